@@ -1,0 +1,633 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.Drawing.Printing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using System.Windows.Forms.Design;
+using System.Security;
+using System.Security.Permissions;
+
+namespace Janus.Windows.Schedule
+{
+    internal class JNSAD
+    {
+        internal static Graphics a(IntPtr hdc)
+        {
+            UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
+            uiPermission.Assert();
+            try
+            {
+                return Graphics.FromHdc(hdc);
+            }
+            finally
+            {
+                UIPermission.RevertAssert();
+            }
+        }
+
+        internal static void a(Control control, bool allowDrop)
+        {
+            UIPermission uiPermission = new UIPermission(UIPermissionClipboard.AllClipboard);
+            uiPermission.Assert();
+            try
+            {
+                control.AllowDrop = allowDrop;
+            }
+            finally
+            {
+                UIPermission.RevertAssert();
+            }
+        }
+
+        internal static void b(Control control, bool capture)
+        {
+            UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
+            uiPermission.Assert();
+            try
+            {
+                control.Capture = capture;
+            }
+            finally
+            {
+                UIPermission.RevertAssert();
+            }
+        }
+
+        internal static void a(Control control)
+        {
+            UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
+            uiPermission.Assert();
+            try
+            {
+                control.Focus();
+            }
+            finally
+            {
+                UIPermission.RevertAssert();
+            }
+        }
+
+        internal static Control azd(Control control)
+        {
+            UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
+            uiPermission.Assert();
+            try
+            {
+                return control.Parent;
+            }
+            finally
+            {
+                UIPermission.RevertAssert();
+            }
+        }
+
+        public static Bitmap a(string resourceName)
+        {
+            try
+            {
+                Bitmap bitmap = new Bitmap(typeof(Schedule), resourceName);
+                bitmap.MakeTransparent(Color.Magenta);
+                return bitmap;
+            }
+            catch
+            {
+                return (Bitmap)null;
+            }
+        }
+
+        /// <summary>
+        /// Moves forward up to seven days to the first day allowed by daysOfWeek, counting from the
+        /// weekday of referenceDate. If nothing matches, date is returned unchanged.
+        /// </summary>
+        public static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, DateTime referenceDate)
+        {
+            DayOfWeek dayOfWeek1 = a(daysOfWeek, (int)referenceDate.DayOfWeek);
+            DateTime dateTime = date;
+            for (int index = 0; index < 8; ++index)
+            {
+                dateTime = date.AddDays((double)index);
+                DayOfWeek dayOfWeek2 = dateTime.DayOfWeek;
+                if (dayOfWeek1 == dayOfWeek2)
+                    return dateTime;
+            }
+            return date;
+        }
+
+        internal static DayOfWeek a(ScheduleDayOfWeek day)
+        {
+            switch (day)
+            {
+                case ScheduleDayOfWeek.Sunday:
+                    return DayOfWeek.Sunday;
+                case ScheduleDayOfWeek.Monday:
+                    return DayOfWeek.Monday;
+                case ScheduleDayOfWeek.Tuesday:
+                    return DayOfWeek.Tuesday;
+                case ScheduleDayOfWeek.Wednesday:
+                    return DayOfWeek.Wednesday;
+                case ScheduleDayOfWeek.Thursday:
+                    return DayOfWeek.Thursday;
+                case ScheduleDayOfWeek.Friday:
+                    return DayOfWeek.Friday;
+                case ScheduleDayOfWeek.Saturday:
+                    return DayOfWeek.Saturday;
+                default:
+                    return DayOfWeek.Sunday;
+            }
+        }
+
+        /// <summary>
+        /// Returns the first day in daysOfWeek from startDay onward, wrapping past Saturday to
+        /// Sunday. An empty mask gives Sunday.
+        /// </summary>
+        internal static DayOfWeek a(ScheduleDayOfWeek daysOfWeek, int startDay)
+        {
+            for (int index = startDay; index < 7; ++index)
+            {
+                DayOfWeek dayOfWeek = (DayOfWeek)index;
+                ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dayOfWeek);
+                if ((daysOfWeek & scheduleDayOfWeek) != 0)
+                    return dayOfWeek;
+            }
+            for (int index = 0; index < startDay; ++index)
+            {
+                DayOfWeek dayOfWeek = (DayOfWeek)index;
+                ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dayOfWeek);
+                if ((daysOfWeek & scheduleDayOfWeek) != 0)
+                    return dayOfWeek;
+            }
+            return DayOfWeek.Sunday;
+        }
+
+        /// <summary>
+        /// Moves back up to seven days to the allowed day found from the weekday of date. Because
+        /// that search starts at date's own weekday, a flagged date returns itself.
+        /// </summary>
+        public static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek)
+        {
+            DayOfWeek dayOfWeek1 = a(daysOfWeek, (int)date.DayOfWeek);
+            DateTime dateTime = date;
+            for (int index = 0; index < 8; ++index)
+            {
+                dateTime = date.AddDays((double)-index);
+                DayOfWeek dayOfWeek2 = dateTime.DayOfWeek;
+                if (dayOfWeek1 == dayOfWeek2)
+                    return dateTime;
+            }
+            return date;
+        }
+
+        /// <summary>
+        /// True while date is still before the week that follows weekDate. The week starts at the
+        /// nearest earlier or same day that is in daysOfWeek. For example, with a Monday-only mask
+        /// and a Wednesday weekDate, the week starts on the Monday two days earlier and ends on the
+        /// Sunday that follows.
+        /// </summary>
+        internal static bool a(DateTime weekDate, DateTime date, ScheduleDayOfWeek daysOfWeek)
+        {
+            DateTime dateTime1 = JNSAD.a(weekDate, daysOfWeek).AddDays(7.0);
+            DateTime dateTime2 = date.Date;
+            return dateTime1.Date > dateTime2;
+        }
+
+        /// <summary>
+        /// Finds the date in the month of date that is the given occurrence of a day in daysOfWeek.
+        /// Days that fall in the same week as the last counted day, per JNSAD.a(weekDate, date,
+        /// weekDays), share one count, so several flagged days in one week count once.
+        /// </summary>
+        internal static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, OccurrenceInMonth occurrence, ScheduleDayOfWeek weekDays)
+        {
+            int num = 0;
+            DateTime dateTime1 = new DateTime(date.Year, date.Month, 1);
+            int daysInMonth = DateTime.DaysInMonth(date.Year, date.Month);
+            DateTime dateTime2 = DateTime.MinValue;
+            ScheduleDayOfWeek scheduleDayOfWeek = ScheduleDayOfWeek.Sunday | ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Tuesday | ScheduleDayOfWeek.Wednesday | ScheduleDayOfWeek.Thursday | ScheduleDayOfWeek.Friday | ScheduleDayOfWeek.Saturday;
+            // When every day is allowed, Last is just the final day of the month, so the loop is
+            // skipped.
+            if (occurrence == OccurrenceInMonth.Last && daysOfWeek == scheduleDayOfWeek)
+                return dateTime1.AddDays((double)(daysInMonth - 1));
+            DateTime dateTime3 = DateTime.MinValue;
+            for (int days = 0; days < daysInMonth; ++days)
+            {
+                date = dateTime1.AddDays((double)days);
+                if ((JNSAD.a(date.DayOfWeek) & daysOfWeek) != 0)
+                {
+                    // A new count starts only on the first match or once the date reaches seven
+                    // days past the week start of the last counted day.
+                    if (dateTime3 == DateTime.MinValue || !JNSAD.a(dateTime3, date, weekDays))
+                    {
+                        ++num;
+                        dateTime3 = date;
+                    }
+                    // For Last the loop keeps going so that a later match can replace the
+                    // candidate; any other occurrence returns on its first hit.
+                    if (num == (int)occurrence)
+                    {
+                        if (occurrence != OccurrenceInMonth.Last)
+                            return date;
+                        dateTime2 = date;
+                    }
+                    else if (num == 4 && occurrence == OccurrenceInMonth.Last)
+                        dateTime2 = date;
+                }
+            }
+            if (occurrence == OccurrenceInMonth.Last && dateTime2 != DateTime.MinValue)
+                return dateTime2;
+            // When no match is found, date holds the last day of the month from the loop, not the
+            // input date.
+            return date;
+        }
+
+        /// <summary>
+        /// Counts the days in daysOfWeek from the start of the month up to and including date and
+        /// returns the count as an occurrence. The bound uses &lt;=, so when date is not flagged
+        /// the count also includes the first day of the next month if that day is flagged.
+        /// </summary>
+        internal static OccurrenceInMonth aze(DateTime date, ScheduleDayOfWeek daysOfWeek)
+        {
+            int num = 0;
+            DateTime dateTime1 = new DateTime(date.Year, date.Month, 1);
+            int daysInMonth = DateTime.DaysInMonth(date.Year, date.Month);
+            for (int days = 0; days <= daysInMonth; ++days)
+            {
+                DateTime dateTime2 = dateTime1.AddDays((double)days);
+                if ((JNSAD.a(dateTime2.DayOfWeek) & daysOfWeek) != 0)
+                {
+                    ++num;
+                    if (dateTime2 == date.Date)
+                        break;
+                }
+            }
+            return (OccurrenceInMonth)num;
+        }
+
+        internal static ScheduleDayOfWeek a(DayOfWeek dayOfWeek)
+        {
+            switch (dayOfWeek)
+            {
+                case DayOfWeek.Monday:
+                    return ScheduleDayOfWeek.Monday;
+                case DayOfWeek.Tuesday:
+                    return ScheduleDayOfWeek.Tuesday;
+                case DayOfWeek.Wednesday:
+                    return ScheduleDayOfWeek.Wednesday;
+                case DayOfWeek.Thursday:
+                    return ScheduleDayOfWeek.Thursday;
+                case DayOfWeek.Friday:
+                    return ScheduleDayOfWeek.Friday;
+                case DayOfWeek.Saturday:
+                    return ScheduleDayOfWeek.Saturday;
+                default:
+                    return ScheduleDayOfWeek.Sunday;
+            }
+        }
+
+        /// <summary>
+        /// Determine whether the date range occurs within the specified
+        /// workTimeStart and workTimeEnd occurance in the specified
+        /// daysOfWeek occurrence.
+        /// Used for determining whether a appointment is within work hours.
+        /// </summary>
+        public static bool a(DateRange dateRange, ScheduleDayOfWeek daysOfWeek, TimeSpan workTimeStart, TimeSpan workTimeEnd)
+        {
+            // Only the start day's weekday is checked against daysOfWeek.
+            ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dateRange.Start.DayOfWeek);
+            if ((daysOfWeek & scheduleDayOfWeek) != 0)
+            {
+                // A range of one day or longer counts as within work hours without any time check.
+                if (dateRange.End.Subtract(dateRange.Start).TotalDays < 1.0)
+                {
+                    // A short range that crosses midnight has an end time earlier than its start
+                    // time and is rejected.
+                    if (dateRange.End.TimeOfDay < dateRange.Start.TimeOfDay)
+                        return false;
+                    if (dateRange.Start.TimeOfDay >= workTimeStart && dateRange.End.TimeOfDay <= workTimeEnd)
+                        return true;
+                }
+                else
+                    return true;
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Draws five 4-pixel horizontal lines one below another. The alpha on each line goes from
+        /// startAlpha + alphaStep*i down to alphaFade less, and negative values are floored at 0.
+        /// For example, with start 100, step -20 and fade 50, the third line fades from 60 to 10.
+        /// </summary>
+        public static void a(Graphics graphics, Point location, int startAlpha, int alphaStep, Color color, int alphaFade)
+        {
+            Size size = new Size(6, 6);
+            if (size.Width <= 0 || size.Height <= 0)
+                return;
+            for (int index = 0; index < 5; ++index)
+            {
+                int num1 = startAlpha + alphaStep * index;
+                int num2 = num1 - alphaFade;
+                if (num1 < 0)
+                    num1 = 0;
+                if (num2 < 0)
+                    num2 = 0;
+                Color color1 = Color.FromArgb(num1, color);
+                Color color2 = Color.FromArgb(num2, color);
+                Rectangle rect = new Rectangle(location, size);
+                LinearGradientBrush linearGradientBrush = new LinearGradientBrush(rect, color1, color2, 0.0f);
+                Pen pen = new Pen((Brush)linearGradientBrush);
+                Point point = location;
+                point.X += 4;
+                graphics.DrawLine(pen, location, point);
+                pen.Dispose();
+                pen = null;
+                ((Brush)linearGradientBrush).Dispose();
+                linearGradientBrush = null;
+                location.Offset(0, 1);
+            }
+        }
+
+        /// <summary>
+        /// Draws a 1-pixel frame inside bounds and returns bounds shrunk by 1 on each side, so
+        /// content drawn afterwards does not cover the frame.
+        /// </summary>
+        public static Rectangle a(Graphics graphics, Pen pen, Rectangle bounds)
+        {
+            graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
+            graphics.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
+            graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+            graphics.DrawLine(pen, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+            bounds.Inflate(-1, -1);
+            return bounds;
+        }
+
+        /// <summary>
+        /// Draws the top-left edges and then the bottom-right edges with contrasting pens. Raised
+        /// and Sunken add a second inner ring, so they shrink bounds by 2; the other styles shrink
+        /// it by 1.
+        /// </summary>
+        public static Rectangle a(Graphics graphics, ScrollBarStyle style, Rectangle bounds, BorderStyle borderStyle)
+        {
+            if (style == null || borderStyle == BorderStyle.None)
+                return bounds;
+            Pen pen = (Pen)null;
+            if (borderStyle == BorderStyle.Flat)
+                return JNSAD.a(graphics, style.c(), bounds);
+            switch (borderStyle)
+            {
+                case BorderStyle.RaisedLight3D:
+                case BorderStyle.Raised:
+                    pen = style.d();
+                    break;
+                case BorderStyle.SunkenLight3D:
+                    pen = style.e();
+                    break;
+                case BorderStyle.Sunken:
+                    pen = style.f();
+                    break;
+            }
+            graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
+            graphics.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
+            switch (borderStyle)
+            {
+                case BorderStyle.Raised:
+                    pen = style.f();
+                    break;
+                case BorderStyle.RaisedLight3D:
+                    pen = style.e();
+                    break;
+                case BorderStyle.SunkenLight3D:
+                    pen = style.d();
+                    break;
+                case BorderStyle.Sunken:
+                    pen = style.d();
+                    break;
+            }
+            graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+            graphics.DrawLine(pen, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+            if (borderStyle == BorderStyle.Raised || borderStyle == BorderStyle.Sunken)
+            {
+                bounds.Inflate(-1, -1);
+                pen = borderStyle != BorderStyle.Raised ? style.e() : style.b();
+                graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
+                graphics.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
+                pen = borderStyle != BorderStyle.Raised ? style.b() : style.e();
+                graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                graphics.DrawLine(pen, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+            }
+            if (borderStyle != BorderStyle.None)
+                bounds.Inflate(-1, -1);
+            return bounds;
+        }
+
+        /// <summary>
+        /// Tiles the image from the top-left corner of bounds. The last row and column can extend
+        /// past bounds, and clipRectangle is not used.
+        /// </summary>
+        public static void a(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        {
+            int x1 = bounds.X;
+            for (int y = bounds.Y; y < bounds.Bottom; y += image.Height)
+            {
+                for (int x2 = x1; x2 < bounds.Right; x2 += image.Width)
+                {
+                    Rectangle rectangle = new Rectangle(x2, y, image.Width, image.Height);
+                    graphics.DrawImage(image, rectangle, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel);
+                }
+            }
+        }
+
+        /// <summary>
+        /// Centres the image in bounds at its own size. An image larger than bounds gets a negative
+        /// offset.
+        /// </summary>
+        public static void b(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        {
+            int x = bounds.X + (bounds.Width - image.Width) / 2;
+            int y = bounds.Y + (bounds.Height - image.Height) / 2;
+            Rectangle rectangle = new Rectangle(x, y, image.Width, image.Height);
+            graphics.DrawImage(image, rectangle, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel);
+        }
+
+        public static void c(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        {
+            graphics.DrawImage(image, bounds, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel);
+        }
+
+        /// <summary>
+        /// Builds the display name for a designer item. Unknown types fall back to the first string
+        /// assigned.
+        /// </summary>
+        public static string a(Schedule ownerSchedule, object component)
+        {
+            string str = Janus.Windows.Schedule.b.a("");
+            if (component is Schedule)
+            {
+                Schedule schedule = (Schedule)component;
+                str = Janus.Windows.Schedule.b.a("ᒼᓌᓑᓎᓍᓞᓕᓎᒉᒬᓘᓗᓝᓛᓘᓕ");
+                if (((Component)schedule).Site != null)
+                    str = str + Janus.Windows.Schedule.b.a("ᒉᒑ") + ((Component)schedule).Site.Name + Janus.Windows.Schedule.b.a("ᒒ");
+            }
+            else if (component is ScheduleFieldCollection)
+                str = Janus.Windows.Schedule.b.a("ᒯᓒᓎᓕᓍᓜ");
+            else if (component is ScheduleAppointmentOwnerCollection)
+                str = Janus.Windows.Schedule.b.a("ᒸᓠᓗᓎᓛᓜ");
+            else if (component is ScheduleStoredFilterCollection)
+                str = Janus.Windows.Schedule.b.a("ᒼᓝᓘᓛᓎᓍᒯᓒᓕᓝᓎᓛᓜ");
+            else if (component is ScheduleField)
+            {
+                ScheduleField scheduleField = (ScheduleField)component;
+                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)scheduleField.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                if (scheduleField.Key.Length > 0)
+                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + scheduleField.Key + Janus.Windows.Schedule.b.a("ᒐ");
+            }
+            else if (component is ScheduleAppointmentOwner)
+            {
+                ScheduleAppointmentOwner appointmentOwner = (ScheduleAppointmentOwner)component;
+                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)appointmentOwner.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                if (appointmentOwner.Key.Length > 0)
+                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + appointmentOwner.Key + Janus.Windows.Schedule.b.a("ᒐ");
+            }
+            else if (component is ScheduleFormatConditionCollection)
+                str = Janus.Windows.Schedule.b.a("ᒯᓘᓛᓖᓊᓝᒬᓘᓗᓍᓒᓝᓒᓘᓗᓜ");
+            else if (component is ScheduleFormatCondition)
+            {
+                ScheduleFormatCondition formatCondition = (ScheduleFormatCondition)component;
+                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)formatCondition.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                if (formatCondition.Key.Length > 0)
+                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + formatCondition.Key + Janus.Windows.Schedule.b.a("ᒐ");
+            }
+            else if (component is ScheduleFormatStyle)
+            {
+                ScheduleFormatStyle scheduleFormatStyle = (ScheduleFormatStyle)component;
+                // A format style gets a name only when it belongs to ownerSchedule.
+                if ((object)scheduleFormatStyle.amn == (object)ownerSchedule)
+                    str = scheduleFormatStyle.amo;
+            }
+            return str;
+        }
+
+        /// <summary>
+        /// Treats both null and DBNull as empty.
+        /// </summary>
+        public static bool a(object value)
+        {
+            if (value == null || Convert.IsDBNull(value))
+                return true;
+            return false;
+        }
+
+        public static int a(object value1, object value2, IComparer comparer)
+        {
+            return JNSAD.a(value1, value2, comparer, true);
+        }
+
+        /// <summary>
+        /// Compares two values.
+        /// </summary>
+        /// <returns>  -1: value1 is less than value2,
+        ///             0: value1 is equal to value2,
+        ///             1: value1 is greater than value2.</returns>
+        public static int a(object value1, object value2, IComparer comparer, bool ignoreCase)
+        {
+            // DBNull is treated as null. Null sorts before any value, and two nulls are equal. A
+            // value that is not IComparable and differs from the other counts as greater. Any
+            // exception, including one from comparer, gives 1.
+            int num = 0;
+            try
+            {
+                if (comparer == null)
+                {
+                    if (value1 == DBNull.Value)
+                        value1 = (object)null;
+                    if (value2 == DBNull.Value)
+                        value2 = (object)null;
+                    if (value1 is string && value2 is string)
+                    {
+                        num = string.Compare((string)value1, (string)value2, ignoreCase, System.Globalization.CultureInfo.CurrentCulture);
+                    }
+                    else if (value1 != null)
+                    {
+                        if (value2 != null)
+                        {
+                            if (value1 is IComparable)
+                                num = ((IComparable)value1).CompareTo(value2);
+                            else if (value1 == value2)
+                                num = 0;
+                            else
+                                num = 1;
+                        }
+                        else
+                            num = 1;
+                    }
+                    else if (value2 != null)
+                        num = -1;
+                }
+                else
+                    num = comparer.Compare(value1, value2);
+            }
+            catch
+            {
+                num = 1;
+            }
+            return num;
+        }
+
+        /// <summary>
+        /// Case-insensitive substring test. A value that is not a string never matches. ToUpper
+        /// uses the current culture.
+        /// </summary>
+        public static bool a(object text, object value)
+        {
+            if (!(text is string) || !(value is string))
+                return false;
+            text = (object)((string)text).ToUpper();
+            value = (object)((string)value).ToUpper();
+            if (((string)text).IndexOf((string)value) > -1)
+                return true;
+            return false;
+        }
+
+        public static bool b(object text, object value)
+        {
+            if (!(text is string) || !(value is string))
+                return false;
+            text = (object)((string)text).ToUpper();
+            value = (object)((string)value).ToUpper();
+            return ((string)text).EndsWith((string)value);
+        }
+
+        public static bool c(object text, object value)
+        {
+            if (!(text is string) || !(value is string))
+                return false;
+            text = (object)((string)text).ToUpper();
+            value = (object)((string)value).ToUpper();
+            return ((string)text).StartsWith((string)value);
+        }
+
+        /// <summary>
+        /// Blends two colors using the specified alpha blending.
+        /// </summary>
+        public static Color a(Color color1, Color color2, float alpha)
+        {
+            // alpha is the weight given to color1. For example, with alpha 0.25, R values of 200
+            // and 100 give 125. The result is always opaque, and Color.Empty on either side
+            // returns the other colour.
+            if (color1 == Color.Empty)
+                return color2;
+            if (color2 == Color.Empty)
+                return color1;
+            int num1 = (int)Math.Round((double)((float)color1.R * alpha + (float)color2.R * (1f - alpha)), 0);
+            int num2 = (int)Math.Round((double)((float)color1.G * alpha + (float)color2.G * (1f - alpha)), 0);
+            int num3 = (int)Math.Round((double)((float)color1.B * alpha + (float)color2.B * (1f - alpha)), 0);
+            if (num1 > (int)byte.MaxValue)
+                num1 = (int)byte.MaxValue;
+            if (num2 > (int)byte.MaxValue)
+                num2 = (int)byte.MaxValue;
+            if (num3 > (int)byte.MaxValue)
+                num3 = (int)byte.MaxValue;
+            return Color.FromArgb(num1, num2, num3);
+        }
+    }
+}

@@ -1,0 +1,67 @@
+using System;
+using System.Drawing;
+
+using System.Windows.Forms;
+
+namespace Janus.Windows.Schedule
+{
+	/// <summary>
+	/// Drop-down month picker shown as a topmost popup.
+	/// </summary>
+	internal class JNSAX : JNSX
+	{
+		private IntPtr lp_hWndOld	= IntPtr.Zero;
+
+		internal JNSAX() : base()
+		{}
+
+		protected override CreateParams CreateParams
+		{
+			get
+			{
+				CreateParams cp	= base.CreateParams;
+				// Tool window style, so the popup gets no taskbar button.
+				cp.ExStyle		|= 0x00000080;
+				return cp;
+			}
+		}
+
+		internal override void Drop(Point pt, Size szHeader, DateTime month)
+		{
+			this.qw				= true;
+			qv = szHeader.Height;
+			// The popup is shifted up three header heights so the given month sits in the middle
+			// of a seven-row list. The start month is three months earlier for the same reason.
+			pt.Y = pt.Y - qv * 3 - 1;
+			szHeader.Height = szHeader.Height * 7 + 2;
+			base.Size			= szHeader;
+		
+			rb					= month.AddMonths(-3);
+
+			lp_hWndOld			= JNSAN.azj(Handle, IntPtr.Zero);
+			// HWND_TOPMOST with no move, no size and show window.
+			JNSAN.a(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
+			base.Location		= pt;		
+			JNSAD.b(this, true);
+		}
+
+		internal override void UnDrop(bool cancel)
+		{
+			Visible = false;
+			// The saved handle is restored, undoing what was set at drop time.
+			JNSAN.azj(Handle, lp_hWndOld);
+			qp.Enabled			= false;
+			JNSAD.b(this, false);
+			qw					= false;
+			if (qq != null)
+				qq.a(b());
+		}
+
+		/// <summary>
+		/// Left empty on purpose to block the base visibility handling.
+		/// </summary>
+		protected override void OnVisibleChanged(EventArgs e)
+		{
+		}
+	}
+}

@@ -1,0 +1,1224 @@
+namespace Janus.Windows.Schedule
+{
+	using System;
+	using System.Data;
+	using System.Drawing;
+	using System.Resources;
+	using System.Collections;
+	using System.Drawing.Drawing2D;
+	using System.Windows.Forms;
+	using System.ComponentModel;
+	using System.Collections.Generic;
+	using Janus.Windows.Common;
+	using Janus.Windows.Schedule.Design;
+	using Janus.Windows.Common.Layouts;
+	
+		
+	/// <summary>
+	/// A control that enables you to dispaly, create and modify appointments, events and other time driven things.
+	/// </summary>
+	public partial class Schedule : ScrollableBase, JNSAG, JNSAP, JNSAQ, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, System.ComponentModel.ISupportInitialize, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, JNSAH, Janus.Windows.Common.ITextBoxOwner
+	{
+		#region public members
+		/// <summary>
+		/// Performs refresh of data displayed in this Schedule.
+		/// </summary>
+		internal void RefreshData()
+		{
+			// Remove all recurring appointments.
+			this.zd.Clear();
+
+			// Clean member collection.
+			zc.a();
+			this.zb.a();
+			this.abt = null;
+			this.aez.a();
+			this.agp = null;
+			this.ago = DateTime.MaxValue;
+
+			// Without a currency manager there is nothing to load.
+			if (this.adk == null)
+			{
+                // The collections were already cleared above, so the control ends up with nothing
+                // to show.
+                SetDataSource(null);
+				return;
+			}
+
+			// Any failure below detaches the data source and resets aat before the error is
+			// rethrown.
+			try
+			{
+				OnBindingContextChanged();
+
+				// Object to track aparts which define recurrence exceptions.
+				ArrayList exceptions = null;
+
+				// Allocate memory for exceptions only if they exist.
+				if (this.adx != null)
+					exceptions = new ArrayList();
+
+				// Fill in data for appointments.
+				for (int i = 0; i < this.adk.Count; i++)
+				{
+					if (this.adt != null)
+					{
+						// Get Appointment start date & time.
+						DateTime apptStart = DateTime.MinValue;
+						// A start value that cannot be cast to DateTime leaves DateTime.MinValue
+						// in place instead of failing the load.
+						try
+						{
+							apptStart	= (DateTime)this.adt.GetValue(this.adk.List[i]);
+						}
+						catch{}
+
+						// Get Appointment end date & time.
+
+						DateTime apptEnd		= DateTime.MinValue;
+						object owner			= null; 
+                        string subject = "", description = "";
+
+						// Get Appointment subject.
+						if (this.adv != null)
+						{
+							object temp = this.adv.GetValue(this.adk.List[i]);
+						
+							// Strings are used as they are. DBNull and null leave the subject
+							// empty, and other types are converted with ToString.
+							if (temp != null && temp.GetType() == typeof(string))
+								subject = (string)temp;
+							else if (!(temp is DBNull) && temp != null)
+								subject = temp.ToString();
+						}
+
+						// Get Appointment description.
+						if (this.adw != null)
+						{
+							object temp = this.adw.GetValue(this.adk.List[i]);
+
+							if (temp != null && temp.GetType() == typeof(string))
+								description = (string)temp;
+							else if (!(temp is DBNull) && temp != null)
+								description = temp.ToString();
+
+						}
+						
+						// Get End date & time.
+						if (this.adu != null)
+						{
+							object temp = this.adu.GetValue(this.adk.List[i]);
+							// A non-DateTime end value, such as DBNull, falls back to the start
+							// time.
+							if (temp != null && temp.GetType() == typeof(DateTime))
+								apptEnd	= (DateTime)this.adu.GetValue(this.adk.List[i]); 
+							else
+								apptEnd = apptStart;
+						}
+
+						// Get Appointment owner.
+						if (this.ads != null)
+						{
+							object temp = this.ads.GetValue(this.adk.List[i]);
+							// DBNull is mapped to null so that Owner is left unassigned below.
+							if (temp == System.DBNull.Value)
+								owner = null;
+							else
+								owner = temp; 								
+						}
+						
+						ScheduleAppointment appointment;
+						// The start-only constructor is used when the end is missing or earlier
+						// than the start. An end equal to the start still uses the two-date
+						// constructor.
+						if(apptEnd != System.DateTime.MinValue && apptEnd >= apptStart)
+						{
+							appointment		= new ScheduleAppointment(apptStart, apptEnd, subject);
+							if(owner != null) 
+								appointment.Owner =  owner;
+							appointment.Description = description;
+						}
+						else
+						{
+							appointment		= new ScheduleAppointment(apptStart, subject);
+							if(owner != null) 
+								appointment.Owner =  owner;
+							appointment.Description = description;
+						}
+						// Check for recurrence.
+						if (this.adx != null)
+						{
+							object temp = this.adx.GetValue(this.adk.List[i]);
+
+							if (temp != null && temp.GetType() == typeof(string))
+							{
+								string recurrence = (string)temp;
+								if (recurrence.Length > 0)
+								{
+									// A malformed recurrence string clears the pattern instead of
+									// aborting the whole load.
+									try
+									{
+										// Set the recurrence string 
+										appointment.RecurrencePatternInfo = recurrence;
+									}
+									catch
+									{
+										appointment.RecurrencePattern = null;
+									}
+									// Only masters are registered, so that exceptions can find
+									// them in the pass below.
+									if (appointment.aix == RecurrenceState.Master)
+									{ RecurrenceAppointments.b(appointment);
+									}
+								}
+							}
+						}
+						
+						// Check for user defined appointment settings.
+						if (this.ady != null)
+						{
+							object temp = this.ady.GetValue(this.adk.List[i]);
+
+							if (temp != null && temp.GetType() == typeof(string))
+							{
+								string settings = (string)temp;
+								if (settings.Length > 0)
+								{
+									// An invalid settings string is ignored and the appointment
+									// keeps its defaults.
+									try
+									{
+										// Set appointment settings.
+										appointment.SettingsInfo = (string)temp;   
+									}
+									catch
+									{}
+								}
+							}
+						}
+						
+						this.zc.d(appointment);
+
+						// The row index is kept in f for this exception before it waits for the
+						// second pass.
+						if (appointment.aix == RecurrenceState.Exception)
+						{
+							// Store information about exceptions.
+							appointment.f = i;
+							exceptions.Add(appointment);
+						}							
+					}
+				}
+
+				// Resolve recurring appointments exceptions if they exist.
+				if (exceptions != null && exceptions.Count > 0)
+				{
+					// Exceptions are resolved in a second pass, after every row is loaded, so a
+					// master is found wherever its row sits in the list.
+					foreach (ScheduleAppointment app in exceptions)
+					{
+						if (app.a() != null)
+						{
+							ScheduleAppointment master = RecurrenceAppointments.a(app.a().a());
+							if (master != null)
+							{
+								app.a().jb = master.RecurrencePattern;
+
+								// The Contains check keeps the master from holding the same
+								// exception twice.
+								if (!master.RecurrencePattern.Exceptions.Contains(app.a()))
+									master.RecurrencePattern.Exceptions.a(app.a());
+
+								app.a(master);
+								continue;
+							}
+						}
+
+						// An exception whose master cannot be found is turned into a plain
+						// appointment so it still shows.
+						app.a((RecurrenceException)null);
+						app.aix = RecurrenceState.NotRecurring;
+					}
+				}
+
+                // OnAppointmentRead is raised only after exceptions are linked, so handlers see
+                // the final recurrence state.
+                foreach (ScheduleAppointment app in this.zc)
+                {
+
+                    AppointmentEventArgs e = new AppointmentEventArgs(app);
+                    OnAppointmentRead(e);
+                }
+
+                ResolveResolution();
+				
+                this.RaiseRefreshEvent(EventArgs.Empty);
+				
+				this.zn = true;
+                this.afv = true;
+                NotifyAppointmentsChanged((ScheduleAppointmentCollection)null, (ScheduleAppointment)null, EditType.None);
+			}
+			// In case of errors clean up and rethrow.
+			catch (Exception error)
+			{
+                SetDataSource(null);
+				this.aat = false;
+				throw error;
+			}
+		}
+	   
+		/// <summary>
+		/// Rebuilds zb from zc, skipping recurrence exceptions and applying FilterConditionApplied
+		/// when one is set. Recurring exceptions are resolved only after this list is complete.
+		/// </summary>
+		internal void ResolveResolution()
+		{
+			this.zb.a();
+			
+			foreach (ScheduleAppointment app in this.zc)
+			{
+				if (app.aix != RecurrenceState.Exception)
+				{
+					// Recurring appointments are added implicitely.
+                    // We should set here the owner after the refresh/init
+					if (app.Schedule == null)
+						app.ajb = this;
+
+					if (this.FilterConditionApplied != null)
+					{
+						if (this.FilterConditionApplied.a(app))
+						{
+							this.zb.d(app);
+							app.ajb = null;
+						}
+					}
+					else
+					{
+						// Missing condition - so simple add
+						this.zb.d(app);
+						app.ajb = null;
+					}
+				}
+			}
+
+			this.ResolveRecurringExceptions();
+
+			zn = true;
+			this.afv = true;
+			Invalidate();	
+		}
+
+		private void OnFormatStyleChanged(ScheduleFormatStyle val)
+		{
+			this.aek = val.bai(this.DayFont);
+		}
+
+		internal void DrawAllDayEventSwitches() 
+		{ 
+			ael.a();
+			DayElementSwitch eachOwner;
+			// Group mode makes one switch per owner per date. With no dates in zf, the single date
+			// ze is used.
+			if (this.IsGroupByMode())
+			{
+				foreach (ScheduleAppointmentOwner owner in this.yz)
+				{
+					if (this.zf.Count > 0)
+					{
+						foreach (DateTime dt in this.zf)
+						{
+							eachOwner = new DayElementSwitch(zb, dt, false, owner);
+							ael.a(eachOwner);							
+						}
+					}
+					else
+					{
+						eachOwner = new DayElementSwitch(zb, ze, false, owner);
+						ael.a(eachOwner);	
+					}
+				}
+			}
+			else if (this.afi != null)
+			{
+				if (this.zf.Count > 0)
+				{
+					foreach (DateTime dt in this.zf)
+					{
+						eachOwner = new DayElementSwitch(zb, dt, false, afi);
+						ael.a(eachOwner);
+					}
+				}
+				else
+				{
+					eachOwner = new DayElementSwitch(zb, ze, false, afi);
+					ael.a(eachOwner);	
+					return;
+				}
+			}
+			else if (this.zf.Count > 0)
+			{
+				foreach (DateTime dt in this.zf)
+				{
+					DayElementSwitch allDaySwitch = new DayElementSwitch(zb, dt, false);
+					ael.a(allDaySwitch);
+				}
+			}
+			else
+			{
+				DayElementSwitch allDaySwitch = new DayElementSwitch(zb, ze, false);
+				ael.a(allDaySwitch);
+			}
+		}
+
+		private void AddMouseClickeventHandler(Control con, bool addrem)
+		{
+			// Passing false attaches the handlers and passing true detaches them. Detaching works
+			// because delegates to the same instance method compare equal.
+			if(!addrem)
+			{
+				con.DoubleClick += new EventHandler(Shedule_DoubleClick);
+				con.MouseDown +=new MouseEventHandler(Shedule_MouseDown);
+				con.MouseMove +=new MouseEventHandler(Shedule_MouseMove);
+				con.MouseUp +=new MouseEventHandler(Shedule_MouseUp);
+				con.Click += new EventHandler(Shedule_Click);
+				con.MouseLeave +=new EventHandler(Shedule_MouseLeave);
+				con.DragDrop += new DragEventHandler(Shedule_DragDrop);
+				con.DragOver += new DragEventHandler(Shedule_DragOver);
+				con.DragLeave +=new EventHandler(Shedule_DragLeave);
+                con.KeyPress += new KeyPressEventHandler(Schedule_KeyPress);
+                con.KeyDown += new KeyEventHandler(Schedule_KeyDown);
+                con.KeyUp += new KeyEventHandler(Schedule_KeyUp);
+			}
+			else
+			{
+				con.DoubleClick -= new EventHandler(Shedule_DoubleClick);
+				con.MouseDown -=new MouseEventHandler(Shedule_MouseDown);
+				con.MouseMove -=new MouseEventHandler(Shedule_MouseMove);
+				con.MouseUp -=new MouseEventHandler(Shedule_MouseUp);
+				con.Click -= new EventHandler(Shedule_Click);
+				con.MouseLeave -=new EventHandler(Shedule_MouseLeave);
+				con.DragDrop -= new DragEventHandler(Shedule_DragDrop);
+				con.DragOver -= new DragEventHandler(Shedule_DragOver);
+				con.DragLeave -=new EventHandler(Shedule_DragLeave);			
+				con.KeyPress -= new KeyPressEventHandler(Schedule_KeyPress);
+                con.KeyDown -= new KeyEventHandler(Schedule_KeyDown);
+                con.KeyUp -= new KeyEventHandler(Schedule_KeyUp);
+			}
+		}
+
+		private int getDayAppArrayPos()
+		{
+			return aen;
+		}
+
+		private void setDayAppArrayPos(int val)
+		{
+			aen = val;
+		}
+		
+		/// <summary>
+		/// Draws an individual apppointment button in DayView, also creates cache.
+		/// </summary>
+		private ScheduleItem DrawDayViewAppointment(int x, int y, DayElementArea ar, ScheduleAppointment app, Font otherFont, bool measureMode)
+		{
+			bool create = false;
+
+			// Items are cached in aeo and reused across paints. The position counter picks the
+			// slot, and a new item is created only past the end of the cache.
+			if (this.getDayAppArrayPos() >= aeo.Count)
+				create = true;
+
+			y = GetAppointmentTop(x + 5, y);
+			
+			ScheduleItem appDrawingArea = null;
+
+			DateTime temp = ar.a();
+
+			// When the item would not fit above the area's bottom edge, the area is marked instead
+			// and null is returned. The cache position is not advanced, so the slot is reused by
+			// the next call.
+			if (y + aar > ar.rz.Bottom - 1)
+			{
+				try
+				{
+					if (!measureMode)
+					{
+						DayElementArea curAppDrawingArea = ar;
+						curAppDrawingArea.a(true);
+						int index = curAppDrawingArea.c();
+						temp = ar.a().AddDays(1);
+
+						// Walks forward one day at a time while the appointment still runs,
+						// marking each following area until the last index of acj. For example, an
+						// area dated D and an appointment ending at midnight of D+3 marks this
+						// area and the next two.
+						while (temp < app.EndTime)
+						{
+							if (index < acj.Count - 1)
+							{
+								index++;
+								temp = temp.AddDays(1);
+								acj.a(index).a(true);
+							}
+							else
+								break;
+						}
+					}
+					else
+						ar.a(true);
+				}
+				catch{}
+				return appDrawingArea;
+			}
+			// Create new appointment drawing object.
+			if (create)
+			{
+				appDrawingArea = new ScheduleItem(app, aar, (int)this.Interval, false, zj, ar.a(), this);
+				
+				appDrawingArea.custom_font = otherFont;
+				appDrawingArea.LeftMargin = y;
+
+				aeo.Add(appDrawingArea);
+
+				// Set appointment state.
+
+				if (app.Selected)
+					appDrawingArea.a(AppointmentState.Focus);
+				else
+					appDrawingArea.a(AppointmentState.Normal);
+
+				appDrawingArea.MouseDownHoverActive = agm;
+				// Mark appointment as all-day event if needed.
+				if((int)app.Duration.TotalDays >= 1)
+					appDrawingArea.IsAllDayAppointment = true;
+				else
+					appDrawingArea.IsAllDayAppointment = false;
+			}
+			else
+			{
+				appDrawingArea = (ScheduleItem)aeo[this.getDayAppArrayPos()];
+
+				// Set appointment state.
+				if (app.Selected)
+					appDrawingArea.a(AppointmentState.Focus);
+				else
+					appDrawingArea.a(AppointmentState.Normal);
+
+				appDrawingArea.custom_font = otherFont;
+				appDrawingArea.a(app);
+				appDrawingArea.jz = Rectangle.Empty;
+
+				appDrawingArea.a(60 /(int) afx);
+				appDrawingArea.kg = temp;
+	
+				appDrawingArea.Width = ar.rz.Width;
+				appDrawingArea.kf = aar;
+				appDrawingArea.LeftMargin = y;
+				appDrawingArea.c(true); 
+				appDrawingArea.f(true);
+				appDrawingArea.a(ScheduleView.MonthView);
+				appDrawingArea.e(false);
+				appDrawingArea.d(false);
+				appDrawingArea.MouseDownHoverActive = agm;
+				appDrawingArea.LeftMarginColor = Color.Empty;
+				appDrawingArea.kz = Color.Empty;
+
+				// Mark appointment as all-day event if needed.
+				if((int)app.Duration.TotalDays >= 1)
+					appDrawingArea.IsAllDayAppointment = true;
+				else
+					appDrawingArea.IsAllDayAppointment = false;
+				
+				appDrawingArea.n = true;
+			}
+
+			setDayAppArrayPos(getDayAppArrayPos() + 1);
+
+			return appDrawingArea;
+		}
+	
+		internal void DrawDayViewAppointment(ScheduleAppointment app, System.DateTime dateOV, int locStart, int locDuration, DayElementArea ar) 
+		{
+			bool create = false;
+			
+			if (getDayAppArrayPos() >= aeo.Count)
+				create = true;
+			
+			if (ar != null) 
+			{
+				if (create) 
+				{
+                    ScheduleItem appDrawingArea = new ScheduleItem(app, aar, (int)afx, false, zj, dateOV, this);
+                    appDrawingArea.custom_font = DayFont;
+                    appDrawingArea.n = false;
+                    // Offsets are in minutes, computed as slot times yy. For example, locStart 4
+                    // and yy 15 give 01:00.
+                    appDrawingArea.a(new TimeSpan(0, locStart * yy, 0));
+                    appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * yy, 0));
+
+                    if (IsGroupByMode())
+                        appDrawingArea.a(ar.a());
+                    else
+                        appDrawingArea.a((ScheduleAppointmentOwner)null);
+
+					if (app.Selected)
+						appDrawingArea.a(AppointmentState.Focus);
+					else
+						appDrawingArea.a(AppointmentState.Normal);
+
+					aeo.Add(appDrawingArea);
+				} 
+				else 
+				{
+					ScheduleItem appDrawingArea = (ScheduleItem)aeo[getDayAppArrayPos()];
+					
+					appDrawingArea.custom_font = DayFont;
+					appDrawingArea.a(zj);
+					appDrawingArea.a(app);
+					appDrawingArea.jz = Rectangle.Empty;
+
+					appDrawingArea.a(60 / (int)afx);
+					appDrawingArea.kg = dateOV;
+					appDrawingArea.Width = ar.rz.Width;
+					appDrawingArea.kf = aar;
+					appDrawingArea.c(true); 
+					appDrawingArea.f(true);
+					appDrawingArea.a(new TimeSpan(0, locStart * yy, 0));
+					appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * yy, 0));
+					appDrawingArea.LeftMarginColor = Color.Empty;
+                    appDrawingArea.kz = Color.Empty;
+
+                    if (IsGroupByMode())
+                        appDrawingArea.a(ar.a());
+                    else
+                        appDrawingArea.a((ScheduleAppointmentOwner)null);
+
+					if (app.Selected)
+						appDrawingArea.a(AppointmentState.Focus);
+					else
+						appDrawingArea.a(AppointmentState.Normal);
+
+
+					appDrawingArea.n = false;
+				}
+			}
+
+			// The slot is consumed even when ar is null, which keeps later calls on the same
+			// positions.
+			setDayAppArrayPos(getDayAppArrayPos() + 1);
+		}
+		
+		/// <summary>
+		/// Draws hidden apppointment label, also creates cache.
+		/// </summary>
+		private void DrawHiddenAppointmentButton(System.DateTime date, int val, System.Drawing.Rectangle background, 
+												 HiddenAppointmentMode mode)
+		{
+			// Determine appropriate action to wind up correct number of labels.
+			bool create = false;
+			
+			// Buttons are created once, added to Controls and reused by index aeq. A null cache
+			// entry returns without advancing aeq.
+			if (this.aeq >= this.aer.Count)
+				create = true;
+			
+			JColorFlatButton newbtn = null;
+			
+			// Create or reset the switch button.
+			if (create)
+			{
+				newbtn = new JColorFlatButton(this, date, val, mode);
+				aer.Add(newbtn);
+				this.Controls.Add(newbtn);
+			}
+			else
+			{
+				newbtn = (JColorFlatButton)aer[aeq];
+				if (newbtn !=  null)
+				{
+					newbtn.HiddenAppointmentsDate = date;
+					newbtn.a(val);
+					newbtn.HiddenAppMode = mode;
+				}
+				else
+					return;
+			}
+			
+			newbtn.Bounds = background;
+			newbtn.BringToFront();	
+			aeq++;
+		}		
+
+		/// <summary>
+		/// Specifies the behaviour of the label which indicate hidden appointments.
+		/// </summary>
+		[Category("Behavior")]
+		[Description("The behavior of the label indicating more appointments")]
+		[DefaultValue(HiddenAppointmentMode.Automatic)]
+		public HiddenAppointmentMode HiddenAppointmentMode
+		{
+			get { return aes; }
+			set 
+			{ 
+				// Rejects values that are not defined in the enum, such as integers cast to it.
+				if (!Enum.IsDefined(typeof(HiddenAppointmentMode), value))
+					throw new InvalidEnumArgumentException();
+
+				if (aes != value) 
+				{
+					aes = value;
+					this.afw = true;
+					this.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Draws appointment button.
+		/// </summary>
+		internal ScheduleItem DrawMonthViewAppointment(ScheduleAppointment app)
+		{		
+			ScheduleItem appDrawingArea = null;
+			
+			bool create = false;
+			// The month view keeps its own cache aep and counter aet, separate from the day view
+			// cache.
+			if (this.aet >= this.aep.Count)
+			{
+				create = true;
+			}
+
+			// Create new appointment drawing object
+			if (create)
+			{
+				appDrawingArea = new ScheduleItem(app, this.aar, (int)afx,
+												   true, ScheduleView.MonthView, app.StartTime, this);
+				appDrawingArea.custom_font = DayFont;
+
+				if (app.Selected)
+					appDrawingArea.a(AppointmentState.Focus);
+				else
+					appDrawingArea.a(AppointmentState.Normal);
+
+				appDrawingArea.n = false;
+				appDrawingArea.jz = Rectangle.Empty;
+				appDrawingArea.IsAllDayAppointment = true;
+				appDrawingArea.MouseDownHoverActive = true;
+
+				aep.Add(appDrawingArea);
+
+			}
+			else
+			{
+				appDrawingArea = (ScheduleItem)aep[aet];
+				appDrawingArea.a(AppointmentState.Normal);
+				appDrawingArea.custom_font = DayFont;
+
+				if (app.Selected)
+					appDrawingArea.a(AppointmentState.Focus);
+				else
+					appDrawingArea.a(AppointmentState.Normal);
+
+				appDrawingArea.n = false;
+				appDrawingArea.jz = Rectangle.Empty;
+				appDrawingArea.a(app);
+				appDrawingArea.a(60 / (int)afx);
+				appDrawingArea.kg = app.StartTime;
+				appDrawingArea.kf = aar;
+				appDrawingArea.c(true); appDrawingArea.f(true);
+				appDrawingArea.e(false);
+				appDrawingArea.IsAllDayAppointment = true;
+				appDrawingArea.d(false);
+				appDrawingArea.LeftMarginColor = Color.Empty;
+				appDrawingArea.kz = Color.Empty;
+				appDrawingArea.MouseDownHoverActive = true;
+			}
+
+			aet++;
+
+			return appDrawingArea;
+		}
+		
+		/// <summary>
+		/// Change the font according to the style. 
+		/// </summary>
+		private void PopulateFontCache()
+		{
+			FontStyle fs = 0;
+			string fontName;
+			fontName = DayFont.FontFamily.Name;
+
+			if(yp.FontUnderline == TriState.True)
+				fs |= FontStyle.Underline;
+			if(yp.FontBold == TriState.True)
+				fs |= FontStyle.Bold;
+			if(yp.FontItalic == TriState.True)
+				fs |= FontStyle.Italic;
+			if(yp.FontStrikeout == TriState.True)
+				fs |= FontStyle.Strikeout;
+
+			FontFamily FamilyFont = new FontFamily(fontName);
+			// If the combined style is unavailable, Bold is tried first, then Italic, Strikeout
+			// and Underline. With none available, a copy of DayFont is used.
+			if (!FamilyFont.IsStyleAvailable(fs))
+			{
+				if (!FamilyFont.IsStyleAvailable(FontStyle.Bold))
+				{
+					if (FamilyFont.IsStyleAvailable(FontStyle.Italic))
+						fs = FontStyle.Italic;
+					else if (FamilyFont.IsStyleAvailable(FontStyle.Strikeout))
+						fs = FontStyle.Strikeout;
+					else if (FamilyFont.IsStyleAvailable(FontStyle.Underline))
+						fs = FontStyle.Underline;
+					else
+					{
+						// No usable style, so we just use a copy of the day font.
+                        if (aae != null)
+                        {
+                            aae.Dispose();
+                            aae = null;
+                        }
+                        aae = (Font)DayFont.Clone();
+						return;
+					}
+
+				}
+				else
+					fs = FontStyle.Bold;
+			}
+			else 
+				fs = FontStyle.Regular;
+
+            // The previous cached font is disposed before it is replaced.
+            if (aae != null)
+            {
+                aae.Dispose();
+                aae = null;
+            }
+
+			if (afx != Interval.SixtyMinutes)
+			{
+				// The point size is truncated before doubling, so 8.25 pt becomes 16.
+				int DayFontSize = (int)this.DayFont.SizeInPoints * 2;
+				aae = new Font(fontName, DayFontSize, fs);
+			}
+					
+			else
+				aae = new Font(fontName, DayFont.SizeInPoints, fs);
+		}
+
+		/// <summary>
+		/// Gets or sets the maximum date.
+		/// </summary>
+		/// <value>DateTime value</value>
+		/// <remarks>Value must not be less than <see cref="MinDate"/> and not greater than 12/31/9998.</remarks>
+		[LocalizableAttribute(true), Description("The maximum allowable date")]
+		
+		public DateTime MaxDate
+		{
+			get
+			{ 
+				return aeu;	
+			}
+			set
+			{
+				if (this.aeu != value)
+				{
+					// Only the date part is stored and checked. The upper bound matches the
+					// default set in ResetMaxDate.
+					if (value.Date < this.aev)
+						throw new ArgumentOutOfRangeException(ScheduleStrings.MAXDATECANNOTBELTMINDATE);
+
+					if (value.Date > new DateTime(9998, 12, 31))
+						throw new ArgumentOutOfRangeException(value.ToShortDateString() + ScheduleStrings.MAXDATE);
+
+					aeu = value.Date;
+					this.OnMaxDateChanged(EventArgs.Empty);
+
+					// Weeks is shrunk only when the whole range is shorter than ack weeks,
+					// rounding up. For example, 10 days gives 1 full week plus a remainder, so 2.
+					int days = (int)aeu.Subtract(aev).TotalDays;
+					if (days / 7 < ack)
+					{
+						int weeks = days / 7;
+						if (days % 7 != 0)
+							weeks++;
+						Weeks = weeks;
+					}
+
+					// When the current date falls beyond the new maximum, Date is moved and the
+					// method returns before SaveScheduleLayout.
+					if (aeu < ze)
+					{
+						Date = aeu;
+						return;
+					}
+
+					SaveScheduleLayout();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Resets the maximum allowable date to the default value.
+		/// </summary>
+		public void ResetMaxDate()
+		{
+			// DateTime.MaxValue.Date minus one year is 12/31/9998, the same as the upper bound
+			// enforced by the setter.
+			MaxDate = DateTime.MaxValue.Date.AddYears(-1);
+		}
+
+
+		/// <summary>
+		/// Determines if the MaxDate property has been changed from its default value.  
+		/// </summary>
+		/// <returns>True if MaxDate has changed, false if not.</returns> 
+		public bool ShouldSerializeMaxDate()
+		{
+			return !this.aeu.Equals(DateTime.MaxValue.Date.AddYears(-1));
+		}
+
+		/// <summary>
+		/// Gets or sets the minimum date.
+		/// </summary>
+		/// <value>DateTime value</value>
+		/// <remarks>Value must not be greater than <see cref="MaxDate"/> and not less than 2/1/0001.</remarks>
+		[Description("The minimum allowable date")]
+		[LocalizableAttribute(true)]
+		[Editor(typeof(Janus.Windows.Schedule.Design.DateTimeEditor), typeof(System.Drawing.Design.UITypeEditor)), 
+		TypeConverter(typeof(System.ComponentModel.DateTimeConverter))]
+		public DateTime MinDate
+		{
+			get
+			{
+				return aev;
+			}
+			set
+			{
+				// The comparison uses the full value while aev holds only a date, so a value with
+				// a time part always passes this check.
+				if (this.aev != value)
+				{
+					if (value.Date > aeu)
+						throw new ArgumentOutOfRangeException(ScheduleStrings.MINDATECANNOTBEGTMAXDATE);
+
+					if (value.Date < new DateTime(1, 2, 1))
+						throw new ArgumentOutOfRangeException(value.ToShortDateString() + ScheduleStrings.MINDATEATLEAST);
+
+					aev = value.Date;
+					this.OnMinDateChanged(EventArgs.Empty);
+
+					int days = (int)aeu.Subtract(aev).TotalDays;
+					if (days / 7 < ack)
+					{
+						int weeks = days / 7;
+						if (days % 7 != 0)
+							weeks++;
+						Weeks = weeks;
+					}
+
+					// When the current date falls before the new minimum, Date is moved and the
+					// method returns before SaveScheduleLayout.
+					if (aev > ze)
+					{
+						Date = aev;
+						return;
+					}
+
+					SaveScheduleLayout();
+				}
+			}
+		}
+		
+		/// <summary>
+		/// Determines if the MinDate property has been changed from its default value.  
+		/// </summary>
+		/// <returns>True if MinDate has changed, false if not.</returns> 
+		public bool ShouldSerializeMinDate()
+		{
+			return !this.aev.Equals(DateTime.MinValue.AddMonths(1));
+		}
+
+		/// <summary>
+		/// Resets the minimum allowable date to the default value.
+		/// </summary>
+		public void ResetMinDate()
+		{
+			// DateTime.MinValue plus one month is 2/1/0001, the same as the lower bound enforced
+			// by the setter.
+			MinDate = DateTime.MinValue.AddMonths(1);
+		}
+
+
+		/// <summary>
+		/// Used to draw appropriate background render for header or calendar paint handler.
+		/// </summary>
+		internal Brush GetBackgroundRender(ScheduleFormatStyle e, Rectangle rc)
+		{
+			// The brush rectangle starts at the client top and grows by zo, so the gradient is
+			// laid over that extended area instead of rc alone.
+			rc.Y = ClientRectangle.Top;
+			rc.Height += zo;
+			return e.a(rc);
+		}
+
+		internal Pen GetGridLinePen()
+		{
+			// The pen is created once and cached in aew, and DisposeResources releases it. Callers
+			// must not dispose it.
+			if (aew == null)
+				aew = new Pen(GridLineColor);
+
+			return aew;
+		}
+
+		/// <summary>
+		/// Specifies the color of the line borders for the ScheduleAppointment objects
+		/// </summary>
+		[Description("Specifies the color of the line borders for the ScheduleAppointment objects")]
+		public Color AppointmentOutLineColor
+		{
+			get { return aex; }
+			set
+			{
+				if (aex != value)
+				{
+					aex = value;
+					Invalidate(true);
+				}
+			}
+		}
+		
+		/// <summary>
+		/// Determines if the AppointmentOutLineColor property has been changed from its default value.  
+		/// </summary>
+		/// <returns>True if AppointmentOutLineColor has changed, false if not.</returns> 
+		public bool ShouldSerializeAppointmentOutLineColor()
+		{
+			return !aex.Equals(SystemColors.WindowFrame);	
+		}
+		
+		/// <summary>
+		/// Resets the AppointmentOutLineColor to default value.
+		/// </summary>
+		public void ResetAppointmentOutLineColor()
+		{
+			AppointmentOutLineColor = SystemColors.WindowFrame;
+		}
+
+		/// <summary>
+		/// For internal use only.
+		/// </summary>
+		internal Pen GetOutLinePen(Color c)
+		{
+			// The pen is cached on first use, so only the color passed on that call takes effect.
+			if (aey == null)
+			{
+				if (c.IsEmpty)
+					c = ControlPaint.LightLight(c);
+
+				aey = new Pen(c);
+			}
+
+			return aey;
+		}
+		
+		/// <summary>
+		/// Returns the brush used for the fore color.
+		/// </summary>
+		internal Brush GetBrushForeColor(ScheduleFormatStyle e)
+		{
+			return e.a(this.ForeColor);
+		}
+
+		private void DisposeResources()
+		{
+			if (aey != null)
+			{
+				aey.Dispose();
+				aey = null; 
+			}
+
+			if (aew != null)
+			{
+				aew.Dispose();
+				aew = null;
+			}
+
+			if (aff != null)
+			{
+				aff.Dispose();
+				aff = null;
+			}
+
+			if (afe != null)
+			{
+				afe.Dispose();
+				afe = null;
+			}
+
+			if (ags != null)
+			{
+				ags.bbc();
+				ags = null;
+			}
+
+			if (this.afk != null)
+			{
+				this.afk.Dispose();
+				this.afk = null;
+			}
+
+			hb.l();
+		}
+
+		/// <summary>
+		/// Removes Specified appointment from colleciton for currently
+		/// selected appointments.
+		/// </summary>
+		/// <param name="app">ScheduleAppointment - Appointment to remove.</param>
+		internal void RemoveFromSelectedAppointments(ScheduleAppointment app)
+		{
+			if (aez != null)
+			{
+				if (aez.Contains(app))
+				{
+					// The focused appointment reference is cleared too, so it does not point at a
+					// deselected item.
+					if (this.abt == app)
+					{
+						this.abt = null;
+					}
+					app.aiv = false;
+					aez.Remove(app);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Adds Specified appointment to colleciton for currently
+		/// selected appointments.
+		/// </summary>
+		/// <param name="app">ScheduleAppointment - Appointment to add.</param>
+		internal void AddToSelectedAppointments(ScheduleAppointment app)
+		{
+			if (aez == null)
+				aez = new ScheduleSelectedAppointments(this);
+
+			aez.Add(app);
+		}
+
+		/// <summary>
+		/// Gets currently selected appointments.
+		/// </summary>
+		[Browsable(false)]
+		public ScheduleSelectedAppointments SelectedAppointments
+		{
+			get
+			{ return aez; }
+		}
+		
+		/// <summary>
+		/// Specifies hour format.
+		/// </summary>
+		[LocalizableAttribute(true)]
+		[DefaultValue(TimeFormat.TwelveHours)]
+		[Description("Indicates the hour time format for the Schedule")]
+		public TimeFormat TimeFormat
+		{
+			get { return afa; }
+			set
+			{
+				if (this.afa != value)
+				{
+					this.afa = value;
+					this.PerformTimeFormatChange();
+				}
+			}
+		}
+
+		/// <summary>
+		/// For internal use only. Draws daypart separator.
+		/// </summary>
+		internal void DrawHorzPartSeparator(System.Drawing.Graphics g, System.Drawing.Rectangle rc)
+		{
+			VisualStyle vs = GetCachedVisualStyle(ScheduleArea.TimeNavigator);
+						
+			// The theme helper is created lazily and shared with DrawVertDaySeparator. Magenta
+			// pixels become transparent.
+			if (ags == null)
+			{
+				Bitmap nf1 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
+				Bitmap nf2 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
+
+				if (nf1 != null)
+					nf1.MakeTransparent(System.Drawing.Color.Magenta);
+
+				if (nf2 != null)
+					nf2.MakeTransparent(System.Drawing.Color.Magenta);
+
+				ags = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
+			}
+
+			Brush br = null;
+			// Zero-sized rectangles return before a brush is built, because LinearGradientBrush
+			// throws on an empty rectangle.
+			if (rc.Width == 0 || rc.Height == 0)
+				return;
+
+			if (vs == VisualStyle.Office2003)
+				br = new LinearGradientBrush(rc, ags.p, ags.q, 0);
+			
+			else
+				br = ags.a(rc, 0);
+
+			if (br != null)
+			{
+				g.FillRectangle(br, rc);
+				// Brushes are created per call, so each one is disposed right after filling.
+				br.Dispose();
+				br = null;
+			}
+		}
+
+		/// <summary>
+		/// For internal use only. Draws day separator.
+		/// </summary>
+		internal void DrawVertDaySeparator(System.Drawing.Graphics g, System.Drawing.Rectangle rc)
+		{
+			VisualStyle vs = GetCachedVisualStyle(ScheduleArea.AllDayArea);
+		
+			
+			if (ags == null)
+			{
+				Bitmap nf1 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
+				Bitmap nf2 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
+
+				if (nf1 != null)
+					nf1.MakeTransparent(System.Drawing.Color.Magenta);
+
+				if (nf2 != null)
+					nf2.MakeTransparent(System.Drawing.Color.Magenta);
+
+				ags = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
+			}
+			Brush br = null;
+
+			if (vs == VisualStyle.Office2003)
+				br = new SolidBrush(ags.r);
+
+			else
+				br = ags.b(rc);
+
+			if (br != null)
+			{
+				g.FillRectangle(br, rc);
+				br.Dispose();
+				br = null;
+			}
+		}
+        #endregion         
+    }
+}

@@ -1,0 +1,1300 @@
+namespace Janus.Windows.Schedule
+{
+	using System;
+	using System.Collections;
+	using System.ComponentModel;
+	using System.Drawing;
+	using System.Windows.Forms;
+	using Janus.Windows.Common;
+	using Janus.Windows.Common.Layouts;
+
+	public partial class Schedule : ScrollableBase, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, ITextBoxOwner
+	{
+		/// <summary>
+		/// Specifies the interval in which the hour is divided.
+		/// </summary>
+		[DescriptionAttribute("Specifies the interval in which the hour is divided")]
+		[DefaultValueAttribute(Janus.Windows.Schedule.Interval.ThirtyMinutes)]
+		[CategoryAttribute("Dates/Times")]
+		[LocalizableAttribute(true)]
+		public Interval Interval
+		{
+			get
+			{
+				return this.afx;
+			}
+			set
+			{
+				if (!Enum.IsDefined(typeof(Interval), value))
+				{
+					throw new InvalidEnumArgumentException();
+				}
+				if (this.afx != value)
+				{
+					if (this.zj == ScheduleView.DayView)
+					{
+						// The enum's integer value divides 60, and yy is then used as the slot
+						// length in minutes: a value of 4 gives 15. yy must be set before
+						// AlignRangeToInterval, which rounds with it. afx changes only after the
+						// range is aligned.
+						this.yy = 60 / (int)value;
+						this.AlignRangeToInterval();
+						this.afx = value;
+						this.an();
+						this.f(null);
+						// The first visible time goes through b() so that it fits the new slot
+						// size.
+						this.FirstVisibleTime = this.b(this.FirstVisibleTime);
+					}
+					else
+					{
+						this.afx = value;
+						this.yy = 60 / (int)this.afx;
+					}
+					this.OnIntervalChanged(EventArgs.Empty);
+				}
+			}
+		}
+
+		private void AlignRangeToInterval()
+		{
+			TimeSpan time = this.abu.Start.TimeOfDay;
+			// Minutes are rounded down to a multiple of yy. With yy = 15, a start of 9:07 gives
+			// 540, which is 9:00.
+			int min = time.Hours * 60 + time.Minutes / this.yy * this.yy;
+			DateTime tmpStart = this.abu.Start.Date.AddMinutes(min);
+
+			time = this.abu.End.TimeOfDay;
+			int max = time.Hours * 60 + time.Minutes / this.yy * this.yy;
+			// A range that rounds to zero or negative length is widened to one slot. With yy = 15,
+			// 9:07–9:10 becomes 9:00–9:15.
+			if (max <= min)
+				max += this.yy;
+
+			this.a(tmpStart, this.abu.End.Date.AddMinutes(max));
+
+			this.aca = this.abu.Start;
+			this.abn = this.aca;
+		}
+
+		/// <summary>
+		/// Gets or sets a value indicating how to highlight a selected appointment when the control 
+		/// losses the focus. 
+		/// </summary>
+		[Description("Indicates the way the selected item in the control is highlighted when the control loses focus")]
+		[DefaultValue(HideSelection.HideSelection)]
+		public HideSelection HideSelection
+		{
+			get
+			{
+				return this.afy;
+			}
+			set
+			{
+				if (this.afy != value)
+				{
+					this.afy = value;
+					Invalidate();
+				}
+			}
+		}
+		/// <summary>
+		/// Overrides background painting so that no background is drawn.
+		/// </summary>
+		protected override void OnPaintBackground(PaintEventArgs e)
+		{
+		}
+		/// <summary>
+		/// Determines whether the Schedule control should scroll its contents when the user 
+		/// drag the scroll thumb along the vertical scroll bar.
+		/// </summary>
+		[Category("Behavior")]
+		[DefaultValue(true)]
+		[Description("Determines whether the Schedule control should scroll its contents when the user drag the scroll thumb along the vertical scroll bar.")]
+		public bool ContinuousScroll
+		{
+
+			get
+			{
+				return this.afz;
+			}
+			set
+			{
+				this.afz = value;
+			}
+		}
+
+		private int GetRowCount()
+		{
+			// With DayStartHour 8 and yy = 30 this is 16.
+			return (this.DayStartHour * 60) / this.yy;
+		}
+		private void ScrollToPreviousDate()
+		{
+			if (this.zj == ScheduleView.DayView)
+			{
+				this.ar();
+				return;
+			}
+
+			// In week and month views one scroll-bar unit is one week, so the difference in units
+			// times 7 gives the shift in days.
+			int iday = (base.k().f() - this.acm) * 7;
+
+			int dnumber = 7;
+			if (this.zj == ScheduleView.MonthView)
+			{
+				// Month view shows ack weeks at once, so its visible span is ack * 7 days. Week
+				// view shows 7.
+				dnumber = this.ack * 7;
+			}
+
+			DateTime date = this.ze.AddDays(iday);
+			// A shift is rejected if the last visible day would fall after e(aeu) or the first
+			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
+			if (date.AddDays(dnumber - 1) > this.e(this.aeu))
+			{
+				base.k().d(this.acm);
+				return;
+			}
+			if (date < this.f(this.aev))
+			{
+				base.k().d(this.acm);
+				return;
+			}
+			this.acm = base.k().f();
+			this.ze = this.ze.AddDays(iday);
+			this.zn = true;
+			this.f(null);
+			Invalidate();
+		}
+
+
+		private void SetVerticalScrollValue(int value)
+		{
+			if (value != this.acm)
+			{
+				// This uses the same rule as ScrollToPreviousDate: one unit is seven days, and an
+				// out-of-range position puts the scroll bar back to acm.
+				int iday = (value - this.acm) * 7;
+				int dnumber = 7;
+
+				if (this.zj == ScheduleView.MonthView)
+				{
+					dnumber = this.ack * 7;
+				}
+
+				DateTime date = this.ze.AddDays(iday);
+				if (date.AddDays(dnumber - 1) > this.e(this.aeu))
+				{
+					base.k().d(this.acm);
+					return;
+				}
+				if (date < this.f(this.aev))
+				{
+					base.k().d(this.acm);
+					return;
+				}
+				this.acm = value;
+				this.ze = date;
+				this.zn = true;
+				this.f(null);
+				OnScroll(EventArgs.Empty);
+				Invalidate();
+			}
+			// yx is disposed on every call, even when the position did not change.
+			if (this.yx != null)
+			{
+				this.yx.Dispose();
+				this.yx = null;
+			}
+		}
+
+		/// <summary>
+		/// Raises the <see cref="Scrolling"/> event.
+		/// </summary>
+		/// <param name="e">A System.ComponentModel.CancelEventArgs that contains the event data. </param>
+		protected internal override void OnScrolling(System.ComponentModel.CancelEventArgs e)
+		{
+			if (!this.x())
+				e.Cancel = true;
+		}
+		protected internal override void OnVerticalScroll(ScrollEventType eventType)
+		{
+			if (this.zj != ScheduleView.DayView)
+			{
+				if (!this.x()) return;
+				switch (eventType)
+				{
+					case ScrollEventType.SmallDecrement:
+						SetVerticalScrollValue(this.acm - 1);
+						break;
+					case ScrollEventType.SmallIncrement:
+						SetVerticalScrollValue(this.acm + 1);
+						break;
+					case ScrollEventType.LargeDecrement:
+						SetVerticalScrollValue(this.acm - base.k().c());
+						break;
+					case ScrollEventType.LargeIncrement:
+						SetVerticalScrollValue(this.acm + base.k().c());
+						break;
+					case ScrollEventType.ThumbPosition:
+						SetVerticalScrollValue(base.k().f());
+						break;
+					case ScrollEventType.EndScroll:
+						SetVerticalScrollValue(base.k().f());
+						break;
+				}
+				// With ContinuousScroll set, acm is made to follow the scroll-bar position after
+				// the call.
+				if (this.acm != base.k().f() && this.afz) this.acm = base.k().f();
+			}
+		}
+		internal override void OnAreaStyleChanged(EventArgs e)
+		{
+			this.c();
+			this.aC();
+		}
+		internal VisualStyle GetInvalidStyle(ScheduleArea invalidArea)
+		{
+
+			VisualStyle locStyle = VisualStyle.Default;
+
+			switch (invalidArea)
+			{
+				case ScheduleArea.AllDayArea:
+					locStyle = this.VisualStyleAreas.AllDayAreaStyle;
+					break;
+				case ScheduleArea.AppointmetsBorder:
+					locStyle = this.VisualStyleAreas.AppointmentsBorder;
+					break;
+				case ScheduleArea.ControlBorder:
+					locStyle = this.VisualStyleAreas.ControlBorderStyle;
+					break;
+				case ScheduleArea.GridLine:
+					locStyle = this.VisualStyleAreas.GridLineStyle;
+					break;
+				case ScheduleArea.Headers:
+					locStyle = this.VisualStyleAreas.HeadersStyle;
+					break;
+				case ScheduleArea.TimeNavigator:
+					locStyle = this.VisualStyleAreas.TimeNavigatorStyle;
+					break;
+			}
+
+			// An area left at Default takes the control's own VisualStyle.
+			if (locStyle == VisualStyle.Default)
+				locStyle = this.VisualStyle;
+
+			return locStyle;
+		}
+		private void ChangeStyle(ScheduleFormatStyle fs, VisualStyle style)
+		{
+			if (fs.ang != style)
+			{
+				fs.a(style);
+			}
+		}
+		internal override void InvalidateAreasStyle(ScheduleArea invalidArea)
+		{
+			// The control border is handled by the base class, and this method returns without
+			// invalidating.
+			if (invalidArea == ScheduleArea.ControlBorder)
+			{
+				base.InvalidateAreasStyle(invalidArea);
+				return;
+			}
+
+			VisualStyle style = this.GetInvalidStyle(invalidArea);
+			// Only these three areas carry a format style. The others are just repainted.
+			switch (invalidArea)
+			{
+				case ScheduleArea.AllDayArea:
+					ChangeStyle(this.AllDayAreaBackgroundStyle, style);
+					break;
+				case ScheduleArea.Headers:
+					ChangeStyle(this.HeadersFormatStyle, style);
+					break;
+				case ScheduleArea.TimeNavigator:
+					ChangeStyle(this.TimeNavigatorFormatStyle, style);
+					break;
+			}
+
+			Invalidate(true);
+		}
+
+		protected override void OnScrollBarScroll(int scrollCode)
+		{
+			// While x() is false, the scroll bars are pushed back to their stored positions and
+			// the content stays where it is.
+			if (!this.x())
+			{
+				switch (scrollCode)
+				{
+					// Codes 7, 8 and 12 are tracked through j() and acq. All other codes go
+					// through k().
+					case 7:
+					case 8:
+					case 12:
+						base.j().e(this.acq);
+						break;
+					default:
+						if (this.zj != ScheduleView.DayView)
+						{
+							base.k().e(this.acm);
+							return;
+						}
+						// In day view the stored vertical position is aci.c(), or 0 when aci is
+						// null.
+						int t = 0;
+						if (this.aci != null)
+						{
+							t = this.aci.c();
+						}
+						base.k().e(t);
+						break;
+				}
+				return;
+			}
+
+			switch (scrollCode)
+			{
+				case 7:
+				case 8:
+				case 12:
+					this.acq = base.j().f();
+					if (this.acq < 0)
+						this.acq = 0;
+
+					an();
+					OnScroll(EventArgs.Empty);
+					return;
+
+				case 0:
+					if (this.zj == ScheduleView.DayView)
+					{
+						this.ar();
+					}
+					else
+					{
+						base.k().d(this.acm);
+					}
+					return;
+				case 1:
+					if (this.zj != ScheduleView.DayView && !this.ContinuousScroll)
+					{
+						this.k();
+					}
+					if (this.ContinuousScroll) ScrollToPreviousDate();
+					return;
+			}
+		}
+		/// <summary>
+		/// Indicates whether the Schedule displays a <see cref="ToolTip"/> for the appointmentss
+		/// when its contents are not fully displayed.
+		/// </summary>
+		/// <remarks>
+		/// <para>When the property is set true, a <see cref="global::System.Windows.Forms.ToolTip">ToolTip</see> will be shown if the mouse stops over an appointment
+		/// which is not long enough to dispaly the subject.</para>
+		/// </remarks>
+		[DefaultValue(true)]
+		[Description("Indicates whether the Schedule displays a ToolTip for the appointments when its contents are not fully displayed.")]
+		public bool ShowToolTips
+		{
+			get
+			{
+				return this.aga;
+			}
+			set
+			{
+				this.aga = value;
+			}
+		}
+
+
+		/// <summary>
+		/// Moves all the dragging appointments of specified time.
+		/// </summary>
+		private void AddTimeSpanToAppointments(TimeSpan span, ScheduleAppointmentOwner csa)
+		{
+			this.aba = this.aba.Add(span);
+			// The loop runs over a copy of aez, so changes made to aez while appointments move do
+			// not break the enumeration.
+			ArrayList arrayList = new ArrayList();
+			foreach (ScheduleAppointment sa in this.aez)
+			{
+				arrayList.Add(sa);
+			}
+			foreach (ScheduleAppointment sa in arrayList)
+			{
+				DateTime date = sa.StartTime.Add(span);
+				DateTime value2 = date.Add(sa.Duration);
+				// The target owner is csa's value, or the appointment's current owner when csa is
+				// null.
+				object value = null;
+
+				if (csa != null)
+				{
+					value = csa.Value;
+				}
+				else
+				{
+					value = sa.Owner;
+				}
+				DroppingAppointmentEventArgs e = new DroppingAppointmentEventArgs(sa, date, value2, value);
+				// DroppingAppointment is raised only while abd is false, and a handler may cancel
+				// the move.
+				if (!this.abd)
+				{
+					OnDroppingAppointment(e);
+				}
+				if (!e.Cancel)
+				{
+					if (sa.DataRow != null)
+					{
+						if (this.ag())
+						{
+							// akc is switched to the target owner while a() runs. It is then
+							// restored and the owner is set through the Owner property.
+							object lastOwner = sa.akc;
+							sa.akc = csa.Value;
+							sa.a(date, value2, csa.Value);
+							if (sa.DataRow != null)
+							{
+								sa.akc = lastOwner;
+								sa.Owner = csa.Value;
+							}
+							if (!csa.a(sa.akc))
+							{
+								zn = true;
+							}
+						}
+						else
+						{
+							sa.Move(date, value2);
+						}
+						// A change is recorded only when akd differs from the new start.
+						if (sa.akd != date)
+						{
+							sa.c(true);
+							this.a(sa.ajk, sa, EditType.Change);
+						}
+					}
+				}
+				else
+				{
+					// A cancelled drop still flags the appointment and records a change edit.
+					sa.c(true);
+					this.a(sa.ajk, sa, EditType.Change);
+				}
+				this.zn = true;
+			}
+		}
+		/// <summary>
+		/// Gets or sets the maximum number of rows allowed in the all-day area.
+		/// </summary>
+		[DescriptionAttribute("Represents the maximum number of rows allowed in the all-day area.")]
+		[DefaultValueAttribute(-1)]
+		public int MaxAllDayRows
+		{
+			get
+			{
+				return this.agb;
+			}
+			set
+			{
+				if (this.agb != value)
+				{
+					this.agb = value;
+					an();
+				}
+			}
+		}
+		/// <summary>
+		/// Raises the <see cref="Control.DragLeave"/> event.
+		/// </summary>
+		/// <param name="e">An <see cref="EventArgs"/> that contains the event data.</param>
+		protected override void OnDragLeave(EventArgs e)
+		{
+			Point Point = PointToClient(Cursor.Position);
+			// DragLeave is acted on only when the cursor is actually outside the client area.
+			if (!ClientRectangle.Contains(Point))
+			{
+				base.OnDragLeave(e);
+				if (this.abd)
+				{
+					// The dragged copies in abb are reset to their aiu originals and removed from
+					// zb. The originals go back into aez, and abp is pointed back at its original.
+					if (this.abc)
+					{
+						this.aez.a();
+						foreach (ScheduleAppointment sa in this.abb)
+						{
+							sa.a(sa.aiu.StartTime, sa.aiu.EndTime, sa.aiu.Owner);
+							this.zb.Remove(sa);
+							if (sa == this.abp)
+							{
+								this.abp = sa.aiu;
+							}
+							this.aez.Add(sa.aiu);
+						}
+						this.agh = true;
+						this.aaw = false;
+					}
+					else
+					{
+						foreach (ScheduleAppointment sa in this.aez)
+						{
+							sa.c(false);
+						}
+					}
+					// The drag anchor returns to abf.
+					this.aba = this.abf;
+					this.afw = true;
+					this.zn = true;
+					Invalidate();
+				}
+			}
+		}
+		/// <summary>
+		/// Change the start/end time for Horizontal View.
+		/// </summary>
+		private void SetAppointmentTime(DateTime time, ScheduleAppointmentOwner csa)
+		{
+			if (this.abo == DragType.ResizeRight)
+			{
+				// Right-resize works in whole days: dropping on 5 March sets the end to 6 March
+				// 00:00. The end is never set before the start.
+				DateTime date = time.AddDays(1);
+				// Layout is redone only when the day changes, not on every mouse move within the
+				// same day.
+				if (date != this.abp.EndTime.Date)
+				{
+					if (date < this.abp.StartTime)
+					{
+						this.abp.EndTime = this.abp.StartTime;
+					}
+					else
+					{
+						this.abp.EndTime = date;
+					}
+					if (this.zj == ScheduleView.MonthView)
+					{
+						this.s();
+					}
+					else
+					{
+						this.q();
+					}
+				}
+			}
+			else if (this.abo == DragType.ResizeLeft)
+			{
+				// Left-resize sets the start to the dropped day, never past the end.
+				DateTime date = time;
+				if (date != this.abp.StartTime.Date)
+				{
+					if (date > this.abp.EndTime)
+					{
+						this.abp.StartTime = this.abp.EndTime;
+					}
+					else
+					{
+						this.abp.StartTime = date;
+					}
+					if (this.zj == ScheduleView.MonthView)
+					{
+						this.s();
+					}
+					else
+					{
+						this.q();
+					}
+				}
+			}
+			else
+			{
+				SetDateOrParentIndex(time, csa);
+			}
+		}
+		private void SetDateOrParentIndex(DateTime time, ScheduleAppointmentOwner cs)
+		{
+			DateTime currentTime = time;
+			if (!this.ag())
+			{
+				// Without owners, appointments move only when the day changes. With owners, they
+				// also move when abp's owner differs from the target.
+				if (currentTime.Date != this.aba.Date)
+				{
+					TimeSpan span = currentTime.Subtract(this.aba);
+					this.AddTimeSpanToAppointments(span, cs);
+					Invalidate();
+				}
+			}
+			else
+			{
+				if (currentTime.Date != this.aba.Date || this.abp.Owner != cs.Value)
+				{
+					TimeSpan span = currentTime.Subtract(this.aba);
+					this.AddTimeSpanToAppointments(span, cs);
+				}
+			}
+		}
+		/// <summary>
+		/// Change the dates and owners of the dragged appointments in the all-day area.
+		/// </summary>
+		private void SetOwner(Point point)
+		{
+			point = this.acf.PointToClient(point);
+			if (!this.ag())
+			{
+				foreach (DateShowingArea sda in this.acf.tq)
+				{
+					if (sda.rz.Contains(point))
+					{
+						if (this.abo == DragType.ResizeRight)
+						{
+							ScheduleAppointment sa = this.abp;
+							// Resizing in the all-day area snaps to DayEndHour or DayStartHour of
+							// the hit day.
+							sa.EndTime = sda.a().AddHours(this.DayEndHour);
+						}
+						else if (this.abo == DragType.ResizeLeft)
+						{
+							ScheduleAppointment sa = this.abp;
+							sa.StartTime = sda.a().AddHours(this.DayStartHour);
+						}
+						else if (this.abp.akd != sda.a() || this.abp.ajo.TotalHours < 24)
+						{
+							// Each dragged appointment keeps its day offset from abp, and its
+							// length in days is rounded up, so 1.5 days becomes 2. No move happens
+							// when abp already starts on the hit day and spans 24 hours or more.
+							int dif = 0;
+							int difd = 0;
+							this.aba = sda.a().Date;
+							foreach (ScheduleAppointment sa in this.aez)
+							{
+								DateTime start = sa.ajv.Date;
+								TimeSpan ts = start.Subtract(this.abp.ajv.Date);
+								dif = (int)ts.TotalDays;
+								DateTime date = sda.a().AddDays(dif);
+								difd = (int)sa.ajo.TotalDays;
+								if (sa.ajo.TotalDays % 1 != 0)
+									difd++;
+								DateTime d = date.AddDays(difd);
+								sa.Move(date, d);
+								this.zn = true;
+								this.afw = true;
+								Invalidate();
+							}
+						}
+
+					}
+				}
+			}
+			else
+			{
+				foreach (DateShowingArea dsa in this.acf.tq)
+				{
+					if (dsa.rz.Contains(point))
+					{
+						// The owner is looked up at the cursor's x just below zo, so it does not
+						// depend on the cursor's y.
+						ScheduleAppointmentOwner cs = this.c(point.X + ClientRectangle.Left + 1, this.zo + 10);
+						if (cs != null)
+						{
+							if (this.abo == DragType.ResizeRight)
+							{
+								// Resizing applies only when the hit owner holds abp's owner.
+								if (cs.a(this.abp.Owner))
+									this.abp.EndTime = dsa.a().AddDays(1);
+							}
+							else if (this.abo == DragType.ResizeLeft)
+							{
+								if (cs.a(this.abp.Owner))
+									this.abp.StartTime = dsa.a();
+							}
+							else if (this.abp.akd != dsa.a() || this.abp.ajo.TotalHours < 24 || !cs.a(this.abp.Owner))
+							{
+								int dif = 0;
+								int difd = 0;
+
+								this.aba = dsa.a().Date;
+								foreach (ScheduleAppointment sa in this.aez)
+								{
+
+									DateTime start = sa.ajv.Date;
+									TimeSpan ts = start.Subtract(this.abp.ajv.Date);
+									dif = (int)ts.TotalDays;
+									sa.Owner = cs.Value;
+
+									DateTime date = dsa.a().AddDays(dif);
+									difd = (int)sa.ajo.TotalDays;
+									if (sa.ajo.TotalDays % 1 != 0)
+										difd++;
+									DateTime d = date.AddDays(difd);
+									sa.Move(date, d);
+									this.zn = true;
+									this.afw = true;
+									Invalidate();
+								}
+							}
+						}
+					}
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets the date of the date area at the specified point.
+		/// </summary>
+		private DateTime GetAllDayDateAt(Point point)
+		{
+			foreach (DateShowingArea sda in this.acj)
+			{
+				if (sda.rz.Contains(point) && sda.b())
+				{
+					return sda.a().Date;
+				}
+			}
+			// DateTime.MinValue means no date area lies at that point.
+			return DateTime.MinValue;
+		}
+
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		[Browsable(false)]
+		public int AllDayAreaHeight
+		{
+			get { if (this.acf != null) return this.acf.Height; else return 0; }
+		}
+		/// <summary>
+		/// Allows the user to add new appointments by some kind of mouse actions.
+		/// </summary>
+		[DefaultValueAttribute(AddNewMode.Automatic)]
+		[DescriptionAttribute("Specifies whether the Schedule control should add appointments in response to user interaction.")]
+		[CategoryAttribute("Behavior")]
+		public AddNewMode AddNewMode
+		{
+			get
+			{
+				return this.agc;
+			}
+			set
+			{
+				this.agc = value;
+			}
+		}
+		private bool ShouldDataSourceValueSet(string newValue)
+		{
+			if (this.N())
+			{
+				// When N() is true, the names returned by R, Q, O, P and S are left out of the
+				// field list.
+				if (newValue.Equals(this.R()))
+					return false;
+				if (newValue.Equals(this.Q()))
+					return false;
+				if (newValue.Equals(this.O()))
+					return false;
+				if (newValue.Equals(this.P()))
+					return false;
+				if (newValue.Equals(this.S()))
+					return false;
+			}
+
+			return true;
+		}
+		internal string[] GetDataSourceValues()
+		{
+			if (this.J() != null)
+			{
+				ArrayList arrayList = new ArrayList();
+				PropertyDescriptorCollection descs = this.adk.GetItemProperties();
+				foreach (PropertyDescriptor pd in descs)
+				{
+					if (ShouldDataSourceValueSet(pd.Name))
+						arrayList.Add(pd.Name);
+				}
+				string[] array = new string[arrayList.Count];
+				arrayList.CopyTo(array);
+
+				return array;
+			}
+			return new string[] { };
+		}
+		protected override void OnDoubleClick(EventArgs e)
+		{
+			if (this.age)
+			{
+				Point point = Cursor.Position;
+				point = PointToClient(point);
+				// Buttons in aeo are tested in control coordinates, and those in aep in acf
+				// coordinates.
+				foreach (ScheduleButton sb in this.aeo)
+				{
+					if (sb.jz.Contains(point.X, point.Y))
+					{
+						sb.a(e);
+						return;
+					}
+				}
+				foreach (ScheduleButton sb in this.aep)
+				{
+					Point p = this.acf.PointToClient(Cursor.Position);
+					if (sb.jz.Contains(p.X, p.Y))
+					{
+						sb.a(e);
+						return;
+					}
+				}
+				// Double-clicking an appointment returns without raising DoubleClick.
+				if (this.GetAppointmentAt(point) != null)
+					return;
+				if (this.AddNewMode == AddNewMode.Automatic)
+				{
+					Point mpoint = Cursor.Position;
+					mpoint = PointToClient(mpoint);
+					DateTime StartTime = this.a(mpoint);
+					DateTime EndTime;
+					// A point off the time grid returns without adding an appointment or raising
+					// DoubleClick. Otherwise the new appointment is one slot long, for example
+					// 9:30–10:00 with yy = 30.
+					if (StartTime != DateTime.MinValue)
+						EndTime = StartTime.AddMinutes(this.yy);
+					else
+						return;
+					ScheduleAppointment sa = new ScheduleAppointment(StartTime, EndTime);
+					if (this.CurrentOwner != null)
+						sa.Owner = CurrentOwner.Value;
+					// agl is set before zb.Add so that it is already in place while the add runs.
+					this.agl = AddAction.DoubleClick;
+					this.zb.Add(sa);
+				}
+				base.OnDoubleClick(e);
+			}
+		}
+
+		private bool IsValidChar(char key)
+		{
+			// Control characters such as Backspace and Enter, and symbols such as + or $, do not
+			// start an appointment.
+			if (char.IsLetterOrDigit(key))
+				return true;
+			if (char.IsWhiteSpace(key))
+				return true;
+			if (char.IsPunctuation(key))
+				return true;
+
+			return false;
+
+		}
+		/// <summary>
+		/// Raises the <see cref="Control.KeyPress"/> event.
+		/// </summary>
+		/// <param name="e">A <see cref="KeyPressEventArgs"/> that contains the event data.</param>
+		protected override void OnKeyPress(KeyPressEventArgs e)
+		{
+			// The base handler runs first, so a KeyPress handler can set Handled to prevent the
+			// new appointment.
+			base.OnKeyPress(e);
+			if (e.Handled)
+				return;
+			if (this.AddNewMode == AddNewMode.Automatic && !this.agf)
+			{
+				// MinValue means there is no selected range.
+				if (!this.abu.Start.Equals(DateTime.MinValue))
+				{
+					if (IsValidChar(e.KeyChar))
+					{
+						ScheduleAppointment sa = new ScheduleAppointment(this.abu.Start, this.abu.End);
+						if (CurrentOwner != null)
+							sa.Owner = CurrentOwner.Value;
+						this.agl = AddAction.Typing;
+						this.zb.Add(sa);
+						// The add may not leave the appointment in zb. The steps below run only
+						// when it did.
+						if (this.zb.Contains(sa))
+						{
+							if (sa.ajo.TotalHours < 24)
+								this.EnsureVisible(this.abu.Start);
+							this.agg = sa;
+							this.zn = true;
+							this.c(sa);
+							// Layout is redone before a(sa) looks up the appointment's button, and
+							// the typed character becomes its first text.
+							if (this.zj == ScheduleView.DayView)
+							{
+								this.a((Graphics)null);
+								this.o();
+							}
+							else if (this.zj == ScheduleView.WeekView)
+							{
+								this.q();
+							}
+							else
+							{
+								this.s();
+							}
+							ScheduleButton sb = this.a(sa);
+							if (sb != null)
+							{
+								this.a(sb, e.KeyChar.ToString());
+							}
+							Invalidate();
+						}
+					}
+				}
+			}
+		}
+
+		private bool NeedToScroll(Point positionToCheck)
+		{
+			bool isNeedToScroll = false;
+			// Edge scrolling in day view ticks every 50 ms. Owner scrolling in the other views
+			// ticks every 500 ms.
+			int timerInterval = 50;
+			if (this.zj != ScheduleView.DayView)
+			{
+				if (this.agn && this.ag() && (this.acs & AllowAppointmentDrag.OwnerChange) != 0
+					&& this.afu.Contains(positionToCheck))
+				{
+					isNeedToScroll = true;
+					timerInterval = 500;
+				}
+			}
+			else
+			{
+				if (this.Bounds.Contains(positionToCheck))
+				{
+					if (!this.acf.Bounds.Contains(positionToCheck))
+					{
+						// Scrolling starts when the cursor is within aar pixels of an edge and,
+						// unless acc is empty, has moved more than 5 pixels toward that edge. agi
+						// selects vertical scrolling and agj the forward direction, as
+						// OnScrollTimerTick reads them.
+						if (positionToCheck.Y + this.aar > this.j())
+						{
+							if (this.acc.IsEmpty || positionToCheck.Y - this.acc.Y > 5)
+							{
+								this.agi = true;
+								this.agj = true;
+								isNeedToScroll = true;
+							}
+						}
+						else if (positionToCheck.Y - this.aar <= this.zo)
+						{
+							if (this.acc.IsEmpty || this.acc.Y - positionToCheck.Y > 5)
+							{
+								this.agi = true;
+								this.agj = false;
+								isNeedToScroll = true;
+							}
+						}
+						else if (this.DayColumns > 0 && this.agx < this.acj.Count)
+						{
+							if (positionToCheck.X - this.aar <= this.ach)
+							{
+								if (this.acc.IsEmpty || this.acc.X - positionToCheck.X > 5)
+								{
+									this.agi = false;
+									this.agj = false;
+									isNeedToScroll = true;
+								}
+							}
+							else if (positionToCheck.X + this.aar > this.i())
+							{
+								if (this.acc.IsEmpty || positionToCheck.X - this.acc.X > 5)
+								{
+									this.agi = false;
+									this.agj = true;
+									isNeedToScroll = true;
+								}
+							}
+						}
+					}
+				}
+			}
+			if (isNeedToScroll)
+			{
+				// acc is cleared once scrolling starts, and only one timer is ever created.
+				this.acc = Point.Empty;
+				if (this.yw == null)
+				{
+					this.yw = new Timer();
+					this.yw.Interval = timerInterval;
+					this.yw.Tick += new EventHandler(this.OnScrollTimerTick);
+					this.yw.Enabled = true;
+				}
+				return true;
+			}
+			// When no edge is hit, the direction flags are cleared. If agv is set and the cursor
+			// is outside agw, the drop on agw is undone.
+			this.au();
+			this.agi = false;
+			this.agj = false;
+			if (this.agv)
+			{
+				if (!this.agw.Bounds.Contains(Cursor.Position))
+				{
+					this.agw.b();
+					this.agw.UnDrop(true);
+				}
+			}
+			return false;
+		}
+
+		private void OnRefreshTimerTick(object sender, System.EventArgs e)
+		{
+			Invalidate();
+		}
+
+		private void OnScrollTimerTick(object sender, EventArgs e)
+		{
+			if (this.zj != ScheduleView.DayView)
+			{
+				this.aH();
+				return;
+			}
+			if (this.agi)
+			{
+				if (this.agj)
+				{
+					base.k().d(base.k().f() + 1);
+				}
+				else
+				{
+					base.k().d(base.k().f() - 1);
+				}
+			}
+			else
+			{
+				if (this.agj)
+				{
+					base.j().d(base.j().f() + 1);
+				}
+				else
+				{
+					base.j().d(base.j().f() - 1);
+				}
+			}
+
+		}
+
+
+		private void UpdateColumnGuides(int i, int j)
+		{
+			Rectangle rect = new Rectangle(this.ach - 4, this.ClientRectangle.Top, this.i() - (this.ach - 4), this.ClientRectangle.Height);
+			if (rect.Contains(i, j))
+			{
+				i -= (this.ach - 4);
+				if (i > 0)
+				{
+					int widthspace = this.i() - (this.ach - 4);
+					// Spacing is the width divided by the number of columns that fit at the
+					// cursor's distance, capped at acj.Count. For example, 600 pixels with the
+					// cursor 150 in gives 4 columns spaced 150 apart.
+					int numberofcol = widthspace / i;
+					if (numberofcol > this.acj.Count)
+						numberofcol = this.acj.Count;
+					DrawColumnGuides(widthspace / numberofcol);
+				}
+				else
+					DrawColumnGuides(-1);
+				return;
+			}
+			// -1 means no guides are drawn.
+			DrawColumnGuides(-1);
+			return;
+		}
+
+		private void DrawColumnGuides(int differenceWidth)
+		{
+			// Reversible lines are XOR-drawn on screen, so nothing changes unless the spacing
+			// changes. The old lines are erased by invalidating one-pixel strips at the old
+			// spacing before the new lines are drawn.
+			if (differenceWidth != this.agk)
+			{
+				int x = this.ach - 4;
+				int y = this.zo + 2;
+				int width = this.j() - y;
+				System.Drawing.Point StartPoint = System.Drawing.Point.Empty;
+				System.Drawing.Point EndPoint = System.Drawing.Point.Empty;
+				if (this.agk != -1)
+				{
+					while (x < this.i())
+					{
+						Rectangle aa = new Rectangle(x, y, 1, y + width);
+						base.Invalidate(aa, true);
+						x += this.agk;
+					}
+				}
+
+				this.agk = differenceWidth;
+				x = this.ach - 4;
+				if (this.agk != -1)
+				{
+					while (x < this.i())
+					{
+						StartPoint = PointToScreen(new Point(x, y));
+						EndPoint = PointToScreen(new Point(x, y + width));
+
+						// No line is drawn at the left edge or within one spacing of the right
+						// edge.
+						if (x > this.ach - 4)
+							if (x <= this.ClientRectangle.Right - this.agk)
+								ControlPaint.DrawReversibleLine(StartPoint, EndPoint, SystemColors.ControlDark);
+						x += this.agk;
+					}
+				}
+			}
+		}
+
+		internal bool IsWorkingTime(DateShowingArea difcol, DateTime date, TimeSpan unitSpan)
+		{
+			DateRange dr = new DateRange(date, date.Add(unitSpan));
+			// The first ScheduleHourRange that matches the unit decides the result.
+			if (difcol.ASHRCollection != null)
+			{
+				foreach (ScheduleHourRange sbr in difcol.ASHRCollection)
+				{
+					if (DateRangeUtility.a(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
+						return sbr.a();
+				}
+			}
+
+			// Otherwise the whole unit must lie between aap and aaq on the same day, on a day
+			// flagged in aag. With 8:00–17:00 and 30-minute units, 16:30 counts as working time
+			// but 16:45 does not.
+			if (date >= date.Date.Add(this.aap))
+				if ((date.Add(unitSpan) <= date.Date.Add(this.aaq)) &&
+					(this.a(date.DayOfWeek) & this.aag) != 0)
+					return true;
+			return false;
+		}
+		/// <summary>
+		/// Change the start/end time for Calendar View
+		/// </summary>
+		private void Drag(Point point, ScheduleAppointmentOwner csa)
+		{
+			if (this.acf.Bounds.Contains(point))
+			{
+				// Drags over the all-day area are handled by SetOwner, using the cursor's screen
+				// position.
+				SetOwner(Cursor.Position);
+			}
+			else
+			{
+				DateTime dt = this.a(point);
+				if (!dt.Equals(DateTime.MinValue))
+				{
+					this.aca = dt;
+					TimeSpan NewTimeSpan = new TimeSpan(0, this.yy, 0);
+					if (this.abo == DragType.ResizeLeft)
+					{
+						if (this.ag() && csa != null && !csa.a(this.abp.Owner))
+						{
+							return;
+						}
+						// Left-resize keeps at least one slot, holding the start no later than one
+						// slot before the end.
+						if (dt > this.abp.EndTime.Subtract(NewTimeSpan))
+						{
+							dt = this.abp.EndTime.Subtract(NewTimeSpan);
+						}
+						if (dt != this.abp.StartTime)
+						{
+							if (dt.Date != this.abp.StartTime.Date)
+							{
+								this.abp.StartTime = dt;
+							}
+							else
+							{
+								this.abp.StartTime = dt;
+							}
+						}
+					}
+					else if (this.abo == DragType.ResizeRight)
+					{
+						if (this.ag() && csa != null && !csa.a(this.abp.Owner))
+						{
+							return;
+						}
+						// One slot is added to the cursor's slot time to get the end, so the 10:00
+						// slot with yy = 30 gives 10:30. The end is kept at least one slot after
+						// the start.
+						dt = dt.AddMinutes(this.yy);
+						if (dt < this.abp.StartTime.Add(NewTimeSpan))
+						{
+							dt = this.abp.StartTime.Add(NewTimeSpan);
+						}
+						if (dt != this.abp.EndTime)
+						{
+							if (this.abp.EndTime.Date != dt.Date)
+							{
+								this.abp.EndTime = dt;
+							}
+							else
+							{
+								this.abp.EndTime = dt;
+							}
+						}
+					}
+					else
+					{
+						dt = dt.Add(this.abe);
+						object sii = null;
+						if (this.ag())
+						{
+							sii = this.c(point.X, point.Y).Value;
+						}
+						if (dt != this.aba ||
+							(sii != null && !sii.Equals(this.abp.Owner)))
+						{
+							TimeSpan span = dt.Subtract(this.aba);
+							this.aba = this.aba.Add(span);
+							foreach (ScheduleAppointment sa in this.aez)
+							{
+								if (this.ag())
+								{
+									sa.Owner = sii;
+								}
+								DateTime tsa = sa.StartTime.Add(span);
+								TimeSpan duration;
+								// While the all-day area is shown, an appointment whose ajx is 24
+								// hours or more gets a one-slot duration. If its ajo is also that
+								// long, it is placed at dt instead of being shifted by span.
+								if (sa.ajx.TotalHours >= 24 && this.ShowAllDayArea)
+								{
+									duration = new TimeSpan(0, this.yy, 0);
+								}
+								else
+								{
+									duration = sa.ajx;
+								}
+								if (sa.ajo.TotalHours >= 24 && this.ShowAllDayArea)
+								{
+									if (sa.ajx.TotalHours >= 24)
+									{
+										sa.a(dt, duration, false);
+									}
+									else
+									{
+										sa.a(tsa, duration, true);
+									}
+								}
+								else
+								{
+									sa.a(tsa, duration, false);
+								}
+							}
+							this.afw = true;
+							this.zn = true;
+							Invalidate();
+						}
+					}
+				}
+			}
+		}
+	}
+
+}

@@ -1,0 +1,1263 @@
+using System;
+using System.Collections;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using System.ComponentModel;
+using Janus.Windows.Common;
+
+namespace Janus.Windows.Schedule
+{   
+    public partial class Schedule : ScrollableBase,IJanusControl
+    {        
+        /// <summary>
+        /// This returns true only when the all-day area had to grow and acf exists, in which case
+        /// the layout was already redone with g.
+        /// </summary>
+        private bool ArrangeAppointments(Graphics g)
+        {           
+           if(acf != null)
+           	acf._useCustomPosition = false;
+           // Every element loses its selection and layout first, so elements not arranged below
+           // stay hidden.
+           foreach(AppointmentElement app in aep)
+           {
+           	app._selected = false;
+           	app.layoutRect = Rectangle.Empty;
+           	app.UpdateHitTest();           			           	
+           }
+           
+           // With the all-day area hidden, zt is left empty and nothing is arranged.
+           if(!ShowAllDayArea)
+           {
+           	if(zt == null)
+           		zt = new ArrayList();
+            else
+           		zt.Clear();
+           	return false;
+           }
+           
+           AppointmentElement eapp = null;
+           
+           
+           if(zn)
+           {           	
+           	// The range runs from the start of the first item to the start of the last item in
+           	// acj.
+           	DateRange range = new DateRange(acj.GetItem(0).GetStart(), acj.GetItem(acj.Count - 1).GetStart());
+           	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
+           	// passes afi.
+           	if(!IsResourceAware && CurrentOwner != null)
+           		zt = zb.Find(range, false, afi);
+           	else
+           		zt = zb.Find(range, false);
+           }
+           else
+           {
+           	AppointmentComparer comparer = new AppointmentComparer();
+           	zt.Sort(comparer);
+           }
+
+           foreach(ScheduleAppointment app in zt)
+           {
+           	// Only appointments lasting 24 hours or more are placed in the all-day area.
+           	if(app.Duration.TotalHours >= 24)
+           	{           		           		
+	           	eapp = GetAppointmentElement(app);
+	           	if(eapp != null)
+	           	{
+	           		Arrange(eapp);
+	           		// Appointments whose left edge lies before ach or past the client area are
+	           		// hidden.
+	           		if(eapp.layoutRect.Left < ach || eapp.layoutRect.Left > ClientRectangle.Right)
+           				eapp.layoutRect = Rectangle.Empty;
+	           		
+           			if(acf != null)	           		
+   						acf.Invalidate();
+	           	}
+           	}
+           }
+           AssignAppointmentRows();
+           aet = 0;
+           // The 2 pixels add a margin below the all-day rows. zo only grows here and never
+           // shrinks.
+           int auxArea = AreaForAllDayAppointments + 2;
+           if(zo < auxArea)
+           {
+           	zo = auxArea;
+           	if(acf != null)
+           	{
+           		acf.Height = zo;
+           		UpdateLayout(g);
+           		return true;
+           	}
+           }
+           return false;
+        }       
+                           
+        [ DefaultValue(AlphaMode.Opaque)]
+	    [Description("Determines the default AlphaMode used in format styles with AlphaMode empty.")]
+	    public AlphaMode DefaultAlphaMode
+	    {
+		    get
+		    {
+			    return this.zv;
+		    }
+
+		    set
+		    {
+                // Values outside the enum are rejected.
+                if (!Enum.IsDefined(typeof(AlphaMode), (int)value))
+                {
+                    throw new InvalidEnumArgumentException();
+                }
+                // Empty is rejected because this value is what Empty resolves to in format styles.
+                if (AlphaMode.Empty == value)
+                {
+                    throw new InvalidOperationException(JanusString.GetString("DefaultAlphaMode_NotEmpty"));
+                }
+
+                if (this.zv != value)
+                {
+                    this.zv = value;
+                    this.Invalidate();
+                }
+            }
+	    }
+        
+        [ DefaultValue(AlphaMode.Empty)]
+	    [Description("Represents the default BackColorAlphaMode used in format styles with BackColorAlphaMode empty.")]
+        [Category("Format Styles")]
+	    public AlphaMode DefaultBackColorAlphaMode
+	    {
+		    get
+		    {
+			    return this.zw;
+		    }
+
+		    set
+		    {
+                // Unlike DefaultAlphaMode, Empty is accepted here.
+                if (!Enum.IsDefined(typeof(AlphaMode), (int)value))
+                {
+                    throw new InvalidEnumArgumentException();
+                }
+
+                if (value != this.zw)
+                {
+                    this.zw = value;
+                    this.Invalidate();
+                }
+
+
+            }
+	    }
+        
+        [ DefaultValue(AlphaMode.Empty)]
+	    [Description("Represents the default ForeColorAlphaMode used in format styles with ForeColorAlphaMode empty.")]
+        [Category("Format Styles")]
+	    public AlphaMode DefaultForeColorAlphaMode
+	    {
+		    get
+		    {
+			    return this.zx;
+		    }
+
+		    set
+		    {
+                if (!Enum.IsDefined(typeof(AlphaMode), (int)value))
+                {
+                    throw new InvalidEnumArgumentException();
+                }
+
+                if (value != this.zx)
+                {
+                    this.zx = value;
+                    this.Invalidate();
+                }
+
+            }
+	    }
+        
+        [ Description("Determines the default alpha level used in format styles with Alpha property empty.")]
+        [ DefaultValue(0xff)]
+	    public int DefaultAlpha
+	    {
+		    get
+		    {
+			    return this.zy;
+		    }
+
+		    set
+		    {
+                // The alpha level is an 8-bit value from 0 to 255; the default 0xff is opaque.
+                if (value < 0 || value > 255)
+                    throw new ArgumentOutOfRangeException();
+                
+			    if(this.zy != value)
+			    {
+				    this.zy = value;
+				    this.Invalidate();
+			    }
+		    }
+	    }
+        [ DefaultValue(true)]
+	    [Description("Indicates whether the Tab key is handled by the control to select items.")]
+	    public bool AcceptsTab
+        { 
+            get{ return zz;}
+            set { zz = value;}
+        }        
+                                               
+        internal void DrawBackgroundImage(Graphics g,Rectangle bounds, Rectangle clipRectangle,Image image,Rectangle destRect)
+        {
+            // The back colour is filled within bounds even when there is no image.
+            Rectangle rect1 = Rectangle.Intersect(destRect, bounds);
+            if ((rect1.Width == 0) || (rect1.Height == 0))
+                return;
+
+            Brush backBrush = new SolidBrush(this.BackColor);
+            g.FillRectangle(backBrush, rect1);
+            backBrush.Dispose();
+            backBrush = null;
+            // Past this point, drawing is limited to the clip rectangle. With no overlap, the
+            // watermark is skipped too.
+            rect1 = Rectangle.Intersect(destRect, clipRectangle);
+            if ((rect1.Width == 0) || (rect1.Height == 0))
+                return;
+           
+            if(image != null)
+            {
+                // Draw modes other than Tiled, Stretched or Centered draw no image.
+                switch (this.aab)
+                {
+                    case ImageDrawMode.Tiled:
+                        {
+                            ImageDrawer.DrawTiledImage(g, image, clipRectangle, rect1);
+                            break;
+                        }
+                    case ImageDrawMode.Stretched:
+                        {
+                            ImageDrawer.DrawStretchImage(g, image, clipRectangle, rect1);
+                            break;
+                        }
+                    case ImageDrawMode.Centered:
+                        {
+                            ImageDrawer.DrawCenterImage(g, image, clipRectangle, rect1);
+                            break;
+                        }
+                }
+            }
+            // The watermark is drawn after the image, so it appears on top.
+            if(this.WatermarkImage.Image != null)
+            {
+            	this.aaa.Draw(g,clipRectangle);
+            }
+        }
+
+        [Description("Indicates how to draw a watermark image in the background.")]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        public ScheduleWatermarkImage WatermarkImage
+        {
+            get
+            {
+                // The watermark is created on first access.
+                if (aaa == null)
+                    aaa = new ScheduleWatermarkImage(this);
+                return aaa;
+            }
+        }
+
+        public bool ShouldSerializeWatermarkImage()
+        {
+            // This returns false without creating the watermark when it was never accessed.
+            if (aaa == null)
+                return false;
+            return aaa.ShouldSerialize();
+        }
+
+        public void ResetWatermarkImage()
+        {
+            WatermarkImage.Reset();
+        }
+        
+         [Category("Appearance")]
+         [DefaultValue(typeof(ImageDrawMode),"Stretched")]				         
+         [Description("Specifies how the background image of the Schedule is drawn")]
+        public ImageDrawMode BackgroundImageDrawMode
+        {
+        	get { return aab;}
+        	set
+        	{
+	            if(!Enum.IsDefined(typeof(ImageDrawMode),(int)value))
+                {
+                    throw new InvalidEnumArgumentException();
+                }
+                
+                if (value != this.aab)
+                {
+                    this.aab = value;
+                    // Only the aac region is repainted.
+                    this.Invalidate(aac);                 
+                }        	    
+            }
+        }        
+        
+        /// <summary>
+        /// BackColor is redeclared so the designer treats SystemColors.Window as its default.
+        /// </summary>
+        new public Color BackColor
+        {
+        	get{return base.BackColor;}
+        	set{base.BackColor = value;}
+        }
+        
+        public bool ShouldSerializeBackColor()
+        {
+        	return !BackColor.Equals(System.Drawing.SystemColors.Window);
+        }
+        
+        public void ResetBackColor()
+        {
+        	BackColor = System.Drawing.SystemColors.Window;
+        }
+        
+		private void SetDate(DateTime d)
+        {
+        	// Near the end of the allowed range the week is not built here; Date is moved back
+        	// instead. With a span longer than 7 days it moves to seven days before EndDay(aeu),
+        	// otherwise to FirstDay(aev).
+        	if(d.AddDays(7) > EndDay(aeu))
+        	{
+        		if((EndDay(aeu)).Subtract(FirstDay(aev)).TotalDays > 7)
+        		{
+        			Date = EndDay(aeu.AddDays(-7));
+        			return;
+        		}
+        		else if(Date != FirstDay(aev))
+        		{
+        			Date = FirstDay(aev);
+        			return;
+        		}
+        	}            
+            
+            // firstDay is compared with DayOfWeek numbering, where Sunday is 0.
+            int firstDay = GetDay(FirstDayOfWeek);
+            firstDay--;
+            int val = (int)d.DayOfWeek;
+            int diff = 6;
+            // diff is how many days d lies after the first day of the week. For example, with
+            // firstDay 1 and d on a Sunday (0), diff = 7 - (1 - 0) = 6, and with d on a Wednesday
+            // (3), diff = 2.
+            if(val > firstDay)
+            {
+                diff = val - firstDay ;
+            }
+            else if(val == firstDay)
+            {
+                diff = 0;
+            }
+            else
+            {
+                diff = 7 - (firstDay - val);
+            }
+            // The time of day is dropped, so zf holds midnight values that match
+            // Contains(date.Date) elsewhere.
+            d = d.Date.AddDays(-diff);
+            
+            DateTime end = d.AddDays(7);           
+            zf.Clear();
+            for(;d < end;d = d.AddDays(1))
+            {                
+                // Only days in WorkWeek are kept, so zf can have gaps and can hold fewer than
+                // seven days. The Contains check prevents duplicates.
+                if ((GetDay(d.DayOfWeek) & WorkWeek) == 0
+                    || zf.Contains(d.Date))
+                    continue;
+                zf.Add(d);
+            }            
+            // This needs at least one of the seven days to match WorkWeek; the WorkWeek setter
+            // rejects None.
+            ze = zf[0];
+            acp = true;
+            OnDatesChanged(EventArgs.Empty);
+        }
+                
+        private bool HasInvalidWorkWeek()
+        {
+        	if(zj == ScheduleView.DayView)
+	            foreach(DateTime d in zf)            
+	                if ((GetDay(d.DayOfWeek) & WorkWeek) == 0)                    
+	                    return false;            
+            return false;
+        }
+        
+		public bool IsValidRange()
+		{
+			// zf must hold at least one date. This returns true only for consecutive days, such as
+			// Monday to Friday; Monday and Wednesday alone return false.
+			DateTime d = this.zf[0];
+			for(int i = 1;i<this.zf.Count;i++)
+			{
+				DateTime d1 = this.zf[i];
+				if(d1 != d.AddDays(1))
+					return false;
+				d = d.AddDays(1);
+			}
+			return true;
+		}   
+        
+		[Browsable(false)]
+	    [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public DateRange DateRange
+		{
+			get
+			{
+				if(zf.Count > 0)
+					return new DateRange(zf[0],zf[zf.Count - 1]);
+				// When no dates are shown, both ends are MinValue.
+				return new DateRange(DateTime.MinValue,DateTime.MinValue);
+			}
+		}        
+
+        internal Font DayViewFont
+        {
+            get { return aae; }
+            set
+            {
+                if (aae != value)
+                {
+                    aae = value;
+                    if (zj == ScheduleView.DayView)
+                        UpdateLayout();
+                }
+            }
+        }
+        
+		[Category("Fonts")]
+        [Description("The font of the text displayed by the Schedule and the appointments on month view")]
+        [Localizable(true)]
+        public Font MonthFont
+        {
+            get
+            {
+                // A null field means the font is inherited from the outer control, or DefaultFont
+                // when there is none. Reset sets it back to null.
+                if (this.aaf == null)
+                {
+                    Control control = ControlUtilities.GetOuterControl(this);
+                    if (control == null)
+                    {
+                        return DefaultFont;
+                    }
+                    return control.Font;
+                }
+                return this.aaf;
+            }
+            set
+            {
+                if (this.aaf != value)
+                {
+                    this.aaf = value;                    
+                    // Row heights are recalculated on every change, but the layout is only rebuilt
+                    // when month view is showing.
+                    UpdateFonts();
+                    if (zj == ScheduleView.MonthView)
+                        UpdateLayout();
+                }
+            }
+        }  
+        
+        public bool ShouldSerializeMonthFont()
+        {
+        	return (this.aaf != null);
+        }
+        
+        public void ResetMonthFont()
+        {
+        	MonthFont = null;
+        }
+        
+		[Localizable(true)]
+        [Category("Dates/Times")]
+        [Description("Indicates the working days of the week")]
+        [TypeConverter(typeof(FlagsEnumConverter))]
+        [Editor(typeof(FlagsEnumEditor),typeof(UITypeEditor))]        
+        [DefaultValue(ScheduleDayOfWeek.Monday|ScheduleDayOfWeek.Tuesday|ScheduleDayOfWeek.Wednesday|ScheduleDayOfWeek.Thursday|ScheduleDayOfWeek.Friday)]
+        public ScheduleDayOfWeek WorkWeek
+        {
+            get
+            {
+                return this.aag;
+            }
+            set
+            {
+            	if(this.aag != value)
+            	{
+	                // None is rejected because at least one working day is needed to build the
+	                // displayed week.
+	                if (value == ScheduleDayOfWeek.None)
+	                    throw new ArgumentException();
+	                this.aag = value;
+	                // When zi is set, the displayed dates are rebuilt from ze and marked for
+	                // re-arranging.
+	                if(zi)
+	                {
+		                SetDate(ze);
+		                zn = true;
+		            }
+		            UpdateLayout();
+	            }
+            }
+        }
+		        
+        public void Reset()
+        {            
+            // Collections and the filter are cleared first, then every style is reset, and the
+            // layout is rebuilt once at the end.
+            adc.Clear();
+            za.Clear();            
+            aei.Clear();
+            FilterCondition = null;
+            agt.Clear();
+            
+            yi.Reset();
+            ym.Reset();
+            yu.Reset();
+            yt.Reset();
+            yn.Reset();
+            yo.Reset();
+            yr.Reset();
+            ys.Reset();
+            yp.Reset();
+            yq.Reset();
+            yj.Reset();
+            yk.Reset();
+            yl.Reset();
+            UpdateLayout();
+        }
+        
+        [Category("Dates/Times")]
+        [ DefaultValue(ScheduleDayOfWeek.Sunday)]
+        [Localizable(true)]
+        [Description("The first day of the week as displayed in the Schedule")]
+        public ScheduleDayOfWeek FirstDayOfWeek
+        {
+            get { return aai; }
+            set
+            {
+               if(this.aai != value)
+               {
+               	aai = value;
+               	// Both aai and aah take the new value.
+               	aah = value;
+                UpdateLayout();
+               }
+            }
+        }
+                     
+        [Category("Fonts")]
+        [Description("The font of the text displayed by the Schedule and the appointments on week view.")]
+        [Localizable(true)]
+        public Font WeekFont
+        {
+            get
+            {
+                if (this.aaj == null)
+                {
+                    Control control = ControlUtilities.GetOuterControl(this);
+                    if (control == null)
+                    {
+                        return DefaultFont;
+                    }
+                    return control.Font;
+                }
+                return this.aaj;
+            }
+            set
+            {
+                if (this.aaj != value)
+                {
+                    this.aaj = value;                    
+                    // Row heights are recalculated on every change, but the layout is only rebuilt
+                    // when week view is showing.
+                    UpdateFonts();
+                    if (zj == ScheduleView.WeekView)
+                        UpdateLayout();
+                }
+            }
+        }
+        
+        public bool ShouldSerializeWeekFont()
+        {
+        	return (this.aaj != null);
+        }
+        
+        public void ResetWeekFont()
+        {
+        	WeekFont = null;
+        }
+        
+        public ScheduleAppointment[] GetAppointmentsFromDate(DateTime date)
+        {
+            // An empty result gives a zero-length array.
+            ArrayList el = zb.Find(date);
+            ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
+            
+            int i = 0;
+            foreach(ScheduleAppointment app in el)
+            {
+                Array.SetValue(app,i);
+                i++;
+            }
+            return Array;
+        }
+                
+        public ScheduleAppointment[] GetAppointmentsFromRange(DateRange range)
+        {
+            ArrayList el = zb.Find(range);
+            ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
+            int i = 0;
+            foreach (ScheduleAppointment app in el)
+            {
+                Array.SetValue(app,i);
+                i++;
+            }
+            return Array;
+        }
+        
+        public ScheduleAppointment[] GetAppointmentsFromRange(DateRange range, ScheduleAppointmentOwner owner)
+        {
+        	// owner is used only when the control is resource-aware, and must be non-null then.
+        	// Otherwise it is ignored and all appointments in the range are returned.
+        	if(IsResourceAware)
+	        {
+	            ArrayList el = zb.Find(range, owner.Value);                       
+	            ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
+	            int i = 0;
+	            foreach (ScheduleAppointment app in el)
+	            {
+	                Array.SetValue(app,i);
+	                i++;
+	            }
+	            return Array;
+	        }
+	        else
+	        {
+	        	return GetAppointmentsFromRange(range);
+	        }
+        }
+        
+        [ Localizable(true)]
+        [ Category("Fonts")]
+        [Description("The font of the text displayed by the Schedule and the appointments on day view")]
+        public Font DayFont
+        {
+            get
+            {
+                if (this.aak == null)
+                {
+                    Control control = ControlUtilities.GetOuterControl(this);
+                    if (control == null)
+                    {
+                        return DefaultFont;
+                    }
+                    return control.Font;
+                }
+                return this.aak;
+            }
+            set
+            {
+                if (this.aak != value)
+                {
+                    this.aak = value;                    
+                    // Row heights are recalculated on every change, but the layout is only rebuilt
+                    // when day view is showing.
+                    UpdateFonts();
+                    if (zj == ScheduleView.DayView)
+                        UpdateLayout();
+                }
+            }
+        }  
+        
+        public bool ShouldSerializeDayFont()
+        {
+        	return (this.aak != null);
+        }
+        
+        public void ResetDayFont()
+        {
+        	DayFont = null;
+        }
+        
+        protected override void OnParentFontChanged(EventArgs e)
+        {
+            base.OnParentFontChanged(e);
+            // This only reacts when the current view inherits its font; an explicitly set font is
+            // unaffected.
+            if(this.aak == null && this.zj == ScheduleView.DayView)
+            {
+                UpdateFonts();
+                UpdateLayout();
+            }
+            else if(this.aaj == null && this.zj == ScheduleView.WeekView)
+            {
+                UpdateFonts();
+                UpdateLayout();
+            }
+            else if(this.aaf == null && this.zj == ScheduleView.MonthView)
+            {
+                UpdateFonts();
+                UpdateLayout();
+            }
+        }
+        
+        [Category("Behavior")]
+        [DefaultValue(false)]
+        [Description("Indicates wheter the day-navigation buttons are displayed")]
+        public bool DayNavigationButtons
+        {
+            get { return aal; }
+            set
+            {
+                if(this.aal != value)
+                {
+                	aal = value;
+	                // The setting is stored even before acf exists.
+	                if(acf != null)
+	                    acf.SetNavigationStyle(value);
+                }
+            }
+        }
+        
+        [Description("Specifies whether the all-day area is displayed")]
+        [DefaultValue(true)]
+        public bool ShowAllDayArea
+        {
+            get
+            {
+                return aam;
+            }
+            set
+            {
+                if (this.aam != value)
+                {
+                    this.aam = value;
+                	
+                    // zo is reset so UpdateFonts recomputes the header height for the new setting.
+                    zo = 0;
+
+                    if(zj == ScheduleView.DayView)
+                    {
+                        zn = true;
+                        UpdateLayout();
+                    }
+                }
+            }
+        }
+        
+        
+        [DefaultValue(0)]
+        [Description("Indicates the start of the hour range displayed by the Schedule on DayView.")]
+        public int DayStartHour
+        {
+            get
+            {
+                return aan;
+            }
+            set
+            {
+                // The start hour is checked against the current end hour first. To move from 8–17
+                // to 18–22, set DayEndHour to 22 before setting DayStartHour to 18.
+                if (value >= this.DayEndHour)
+                    throw new ArgumentException(JanusString.GetString("ValidHourRange"));
+                if (value < 0 || value > 23)
+                    throw new ArgumentException(JanusString.GetString("HourValidRange"));
+                if(aan != value)
+                {
+                	aan = value;
+	                // The first visible time is adjusted to stay inside the new hour range.
+	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
+	                if(zj == ScheduleView.DayView)
+	                    UpdateLayout();
+                }
+            }
+        }
+        
+        [DefaultValue(24)]
+        [Description("Indicates the end of the hour range displayed by the Schedule on DayView.")]
+        public int DayEndHour
+        {
+            get
+            {
+                return aao;
+            }
+            set
+            {
+                // DayEndHour must be 1 to 24 and above DayStartHour. To move the range earlier,
+                // set DayStartHour first.
+                if (value <= DayStartHour)
+                    throw new ArgumentException(JanusString.GetString("ValidHourRange"));
+                if (value < 1 || value > 24)
+                    throw new ArgumentException(JanusString.GetString("HourValidRangeEnd"));
+                if(aao != value)
+                {
+                	aao = value;
+	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
+	                if(this.zj == ScheduleView.DayView)
+	                    UpdateLayout();
+                }
+            }
+        }
+        
+        [ Localizable(true)]
+        [Description("Indicates the start time of the day for the working hours.")]
+        [Category("Dates/Times")]        
+        public TimeSpan WorkStartTime
+        {
+            get { return aap; }
+            set
+            {
+            	if(value != aap)
+            	{
+		            aap = value;
+		            
+		            DateTime app = abu.Start;
+		            
+		            // SetTimeInterval is called again only when abu spans exactly one yy-minute
+		            // slot starting at the new work start time.
+		            if(app.TimeOfDay == aap)
+		            {
+		            	app = abu.End;
+		            	if(app.TimeOfDay == this.aap.Add(new TimeSpan(0,yy,0)))
+		            	{
+		            		app = abu.Start;
+		            		app = app.Date;
+		            		DateTime start = app.Add(aap);
+		            		app = abu.Start;
+		            		SetTimeInterval(start,app.AddMinutes(yy));
+		            	}
+		            }
+		            
+		            UpdateLayout();
+            	}
+            }
+        }
+        
+        public bool ShouldSerializeWorkStartTime()
+        {
+        	return !WorkStartTime.Equals(new TimeSpan(8,0, 0));
+        }
+        
+        public void ResetWorkStartTime()
+        {
+        	WorkStartTime = new TimeSpan(8,0, 0);
+        }
+
+        [ Localizable(true)]
+        [Description("Indicates the end time of the day for the working hours.")]
+        [Category("Dates/Times")]        
+        public TimeSpan WorkEndTime
+        {
+            get { return aaq; }
+            set
+            {
+                if(aaq!=value)
+                {
+                	aaq = value;
+                	UpdateLayout(); 
+                }
+            }
+        }
+        
+        public bool ShouldSerializeWorkEndTime()
+        {
+        	return !WorkEndTime.Equals(new TimeSpan(17,0, 0));
+        }
+        
+        public void ResetWorkEndTime()
+        {
+        	WorkEndTime = new TimeSpan(17,0, 0);
+        }
+        
+        private void UpdateFonts()
+        {
+            Font f = null;
+            
+            if(this.zj == ScheduleView.DayView)
+                f = DayFont;
+            else if (this.zj == ScheduleView.WeekView)
+                f = WeekFont;
+            else
+                f = MonthFont;
+
+            if (f != null)
+            {
+                // Row height is the font height plus 6, raised by 3 more when it is 18 or less.
+                // For example, a height of 12.5 gives 12 + 6 = 18, then 21; a height of 15 gives
+                // 21 with no bump.
+                this.aas = (int)f.GetHeight() + 6;
+                if(this.aas<=18)
+                	this.aas = this.aas + 3;
+            }
+            else
+                this.aas = 21;
+
+            ImageList il = GetImageList();
+            if(il != null)
+            {
+            	// A row is never shorter than an image plus 5 pixels.
+            	if (this.aas < il.ImageSize.Height + 5)
+                this.aas = il.ImageSize.Height + 5;
+            }            
+            
+            this.aar = this.aas;
+
+            if(this.zj == ScheduleView.DayView)
+            {
+                int visibleGroupsCount = (int)this.afx * (this.DayEndHour - this.DayStartHour);
+                // zo is only computed while it is 0; the ShowAllDayArea setter resets it to 0.
+                // Without the all-day area it is one row; with it, it is two rows plus 2.
+                // Resource-aware display with agn adds one more row.
+                if(this.zo == 0)
+                {
+                    if(!this.aam)
+                    {
+                        this.zo = this.aas;
+                        if(IsResourceAware && agn)
+                        	this.zo += this.aas;                        
+                    }
+                    else
+                    {
+                        this.zo = this.aar * 2 + 2;
+                        if(IsResourceAware && agn)
+                        	this.zo+=this.aar;                        
+                    }                    
+                }
+
+                // Rows are stretched to fill the client height below zo. For example, with aar 21,
+                // afx 2 and a 24-hour range there are 48 groups, so 1200 free pixels give an aar
+                // of 1200 / 48 = 25.
+                if ((this.aar * visibleGroupsCount) < ClientRectangle.Height - zo)
+                    this.aar = (ClientRectangle.Height - zo)/visibleGroupsCount;
+            }            
+        }
+        
+        public void EnsureVisible(DateTime date, ScheduleAppointmentOwner owner)
+        {            
+            if (!zf.Contains(date.Date))
+            {
+                // The control redraws right away so the row and column checks below run against
+                // the new dates.
+                if (Date.Date != date.Date)
+                {
+                    Date = date;
+                    DrawControl(null);
+                }
+            }            
+            
+            if(zj == ScheduleView.DayView)
+            {
+                // This is the row index from the visible start hour in yy-minute slots. For
+                // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
+                int hour = ((int)date.TimeOfDay.TotalMinutes - this.aan * 60)/yy;
+                int vcount = (ClientRectangle.Height - zo)/aar;
+                if(aci != null)
+                {
+                    int last = aci.Value + vcount;
+                    // The control scrolls only when that row lies outside the visible rows
+                    // aci.Value to aci.Value + vcount - 1. Without aci, the row is stored in aco.
+                    if(hour < aci.Value || hour >= last)
+                        VBar.Value = hour; 
+                }
+                else
+                    aco = hour;
+
+                if(agx > 0)
+                {
+                    TimeSlotElement element = null;
+                    if(IsResourceAware && owner!=null)
+                        element = GetOwnerAppointmentElement(date, owner);                        
+                    else
+                        element = GetAppointmentElementForSeconds(date);    
+
+                    // The control scrolls horizontally only when the element lies outside the agx
+                    // columns starting at acq.
+                    if(element != null && (element.Index < acq || element.Index > acq + agx - 1))
+                    {                        
+                        HBar.Value = element.Index;
+                    }
+                    
+                }
+            }
+            else
+            {
+                if(IsResourceAware && owner != null)
+                    CurrentOwner = owner;
+            }            
+        }
+
+        public void EnsureVisible(ScheduleAppointment appointment)
+        {
+        	// A null appointment is ignored.
+        	if(appointment == null)
+        		return;
+
+            EnsureVisible(appointment.StartTime, GetOwner(appointment.InternalOwner));
+        }
+
+        public void EnsureVisible(System.DateTime date)
+        {
+            // With agx above 0, this delegates to the owner overload using afi.
+            if(agx > 0)
+            {
+                EnsureVisible(date, afi);
+                return;
+            }            				
+            if (!zf.Contains(date.Date))
+            {
+                Date = date;
+                zn = true;
+            }
+            
+            if(zj == ScheduleView.DayView)
+            {
+                int hour = ((int)date.TimeOfDay.TotalMinutes - this.aan * 60)/yy;
+                int vcount = (ClientRectangle.Height - zo)/aar;                               
+                if(aci != null)
+                {
+                    int last = aci.Value + vcount;
+                    if(hour < aci.Value || hour > last)
+                    {
+                        VBar.Value = hour;                        
+                        return;
+                    }
+                }
+                else
+                    aco = hour;
+            }
+        }
+
+        public void EnsureVisible(TimeSpan time)
+        {
+            // The time is applied to the first displayed date, and only in DayView.
+            if(zj == ScheduleView.DayView && zf.Count > 0)
+            {
+            	EnsureVisible(zf[0].Add(time));
+            }
+        }
+
+        private void FinishDragOperation()
+        {
+            if(abo != DragType.None)
+            { 
+              AppointmentChange type = AppointmentChange.EndTime;
+              abp.Editing = false;
+              // Only the left edge changes the start; every other drag type is reported as an
+              // end-time change.
+              if(abo == DragType.ResizeLeft)
+              {
+                  type = AppointmentChange.StartTime;
+              }
+              
+              // A resize that ends where it started raises no event and writes nothing back.
+              if(abp.StartTime != aax || abp.EndTime != aay)
+              {
+                  DateTime newStart = abp.InternalStartTime;
+                  DateTime newEnd = abp.InternalEndTime;
+                  // The original times are restored before AppointmentChanging is raised, so
+                  // handlers see the old values on the appointment and the new value only as
+                  // ProposedValue.
+                  abp.InternalStartTime = aax;
+                  abp.InternalEndTime = aay;
+                  abp.InternalDuration = aaz;
+                  bool cancel = false;
+                  if(type == AppointmentChange.StartTime)
+                  {
+                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(abp, AppointmentChange.StartTime, newStart);
+                      OnAppointmentChanging(args);
+                      // A handler may replace ProposedValue; it must remain a DateTime or this
+                      // cast throws.
+                      newStart = (DateTime)args.ProposedValue;
+                      cancel = args.Cancel;
+                  }
+                  else if(type == AppointmentChange.EndTime)
+                  {
+                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(abp, AppointmentChange.EndTime, newEnd);
+                      OnAppointmentChanging(args);
+                      newEnd = (DateTime)args.ProposedValue;
+                      cancel = args.Cancel;
+                  }                  
+                  // On cancel the restored original times are written back to the bound data, and
+                  // the layout is rebuilt.
+                  if (cancel)
+                  {
+                      SetAppointmentData(abp.ParentItem, abp, EditType.Change);
+                      zn = true;                      
+                      UpdateLayout();
+                  }
+                  else
+                  {
+                      // Only the side reported in the event can differ from the drag result,
+                      // because the other side keeps the value read before the restore.
+                      abp.InternalStartTime = newStart;
+                      abp.InternalEndTime = newEnd;                      
+                      zn = true;                      
+                      SetAppointmentData(abp.ParentItem, abp, EditType.Change);
+                      UpdateAppointment(abp , type);
+                  }
+              }
+            }
+            else
+            {
+                // This is a snapshot of the selection with editing ended, used for every
+                // write-back below.
+                ArrayList ss = new ArrayList();
+                foreach(ScheduleAppointment s in aez)
+                {
+                    s.Editing = false;
+                    ss.Add(s);
+                }
+                if(this.aaw)
+                {
+                    // abi is false while the appointments are removed from zb and zc, and true
+                    // again while they are re-added to zb only.
+                    abi = false;
+                    foreach(ScheduleAppointment app in this.abb)
+                    {
+                        zb.Remove(app);
+                        zc.Remove(app);
+                    }
+                    
+                    abi = true;
+                    
+                    foreach(ScheduleAppointment app in this.abb)
+                    {
+                        zb.Add(app);
+                    }                
+                }
+                else if(abb != null)
+                    foreach(ScheduleAppointment app in abb)
+                        app.UpdateOldRecords();
+
+                if(IsResourceAware)
+                {
+                    try
+                    {
+                        // A drop outside the dragged appointment's owner writes every selected
+                        // appointment back to its data.
+                        if(!abh.Contains(abp.InternalOwner))
+                        {
+                            foreach(ScheduleAppointment app in ss)
+                            {
+                                zn = true;
+                                SetAppointmentData(app.ParentItem, app, EditType.Change);
+                            }
+                        }
+                    }
+                    catch 
+                    {
+                    }
+                }                
+                // The selection is first shifted back by the drag distance, which restores each
+                // appointment to its pre-drag time with its duration kept. MoveSelected then
+                // applies the move once. For example, with aax at 9:00 and a drop at 11:00, durat
+                // is -2h here and +2h at MoveSelected.
+                if (abp.StartTime != aax)
+                {
+                    DateTime st = abp.InternalStartTime;
+                    TimeSpan durat = this.aax.Subtract(abp.InternalStartTime);
+                    // The owner is read before the loop below reassigns InternalOwner on the
+                    // selection.
+                    ScheduleAppointmentOwner owner = GetOwner(abp.Owner);
+
+                    foreach (ScheduleAppointment app in ss)
+                    {                            
+                        DateTime start = app.StartTime.Add(durat);
+                        DateTime end = start.Add(app.Duration);
+                        app.InternalStartTime = start;                            
+                        app.InternalEndTime = end;
+                        
+                        if (abh != null)
+                        {
+                           app.InternalOwner = abh.Value;
+                        } 
+                    }
+
+                    // This is the opposite offset to the one above (st - aax), so the net move
+                    // equals the drag distance.
+                    durat = st.Subtract(this.aax);
+
+                    // In DayView the move targets the dragged appointment's owner; in other views
+                    // it targets CurrentOwner.
+                    if (zj != ScheduleView.DayView)
+                    {
+                        MoveSelected(durat, CurrentOwner);
+                    }
+                    else
+                    {
+                        MoveSelected(durat, owner);
+                    }
+                }                
+                else if(IsResourceAware && abh != null && !abh.Contains(abp.InternalOwner))
+                {
+                    // The previous owner is captured once and passed to every DroppingAppointment
+                    // event.
+                    object obj = abp.Owner;
+                    foreach(ScheduleAppointment app in ss)
+                    {
+                        app.InternalOwner = abh.Value;
+                        DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, obj);
+                        OnDroppingAppointment(args);
+                        if(!args.Cancel)
+                        {
+                            // The owner is only changed on appointments bound to a data row, and
+                            // is only written back when abh contains the new owner.
+                            if(app.DataRow != null)
+                            {
+                                app.Owner = obj;
+                                if (abh.Contains(app.Owner))
+                                {
+                                    zn = true;
+                                    SetAppointmentData(app.ParentItem, app, EditType.Change);
+                                }
+                            }
+                        }
+                        else
+                        {
+                            // A cancelled drop writes the stored data back.
+                            zn = true;
+                            SetAppointmentData(app.ParentItem, app, EditType.Change);                                
+                        }
+                    }                    
+                }
+            }            
+        }
+                              
+        internal bool HasDataSource(AppointmentChange type)
+        {
+            // This returns false when adk is null or the change kind is not listed; otherwise it
+            // reports whether the member for that kind is set.
+            if(adk != null)
+            {
+                switch(type)
+                {
+                    case AppointmentChange.EndTime:                       
+                        return adu != null;
+                    case AppointmentChange.StartTime:
+                        return adt != null;
+                    case AppointmentChange.Owner:
+                        return ads != null;
+                    case AppointmentChange.Text:
+                        return adv != null;
+                    case AppointmentChange.Description:
+                        return adw != null;
+                    case AppointmentChange.RecurrencePattern:
+                        return adx != null;
+                }
+            }
+            return false;
+        }
+    }    
+}

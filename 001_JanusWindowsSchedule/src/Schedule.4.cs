@@ -1,0 +1,1176 @@
+using System;
+using System.Drawing;
+using System.Collections;
+using System.Drawing.Drawing2D;
+using System.Windows.Forms;
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using Janus.Windows.Schedule.Design;
+
+
+namespace Janus.Windows.Schedule
+{
+    /// <summary>
+    /// A control that provides a user interface for appointment scheduling and time management that can be optonally bound to a data source that can contain appointment information.
+    /// </summary>
+    public partial class Schedule : ScrollableBase, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, ISupportInitialize, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+    {
+        internal bool CanChangeAppointment(AppointmentChange change)
+        {
+            // Every change is allowed while appointments are loading, so loading can fill bound
+            // fields.
+            if (this.IsLoadingAppointments())
+                return true;
+
+            // If a field's member is set and aat is true, the change throws instead of returning
+            // false, so this method never returns false. Change kinds not listed are always
+            // allowed.
+            switch (change)
+            {
+                case AppointmentChange.EndTime:
+                    if (this.adu != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+                case AppointmentChange.StartTime:
+                    if (this.adt != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+                case AppointmentChange.Owner:
+                    if (this.ads != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+                case AppointmentChange.Text:
+                    if (this.adv != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+                case AppointmentChange.RecurrencePattern:
+                    if (this.adx != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+                case AppointmentChange.Description:
+                    if (this.adw != null && this.aat)
+                    {
+                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                    }
+                    else
+                        return true;
+            }
+            return true;
+        }
+
+
+
+        internal ScheduleAppointmentOwner GetOwner(object value)
+        {
+            // Matching is by reference or by Equals, so a null value finds an owner whose Value is
+            // null. The first match wins.
+            foreach (ScheduleAppointmentOwner owner in za)
+                if (owner.Value == value || owner.Value != null && owner.Value.Equals(value))
+                    return owner;
+            return null;
+        }
+
+        private ScheduleAppointmentOwner GetOwnerInternal(object value)
+        {
+            foreach (ScheduleAppointmentOwner owner in yz)
+                if (owner.ReferencesValueOrOrganizer(value))
+                    return owner;
+            return null;
+        }
+
+        protected override void OnGiveFeedback(GiveFeedbackEventArgs e)
+        {
+            base.OnGiveFeedback (e);
+
+            // Turning off UseDefaultCursors is what lets the cursor from SetDefaultCursor show
+            // instead of the standard drag cursor.
+            if(acu)
+            {
+                bool onSchedule=Bounds.Contains(PointToClient(Cursor.Position));
+
+                if(onSchedule)
+                {
+                    e.UseDefaultCursors = false;
+                    this.SetDefaultCursor(Cursors.VSplit);
+                }
+                else
+                {
+                    e.UseDefaultCursors = true;
+                }
+                                
+            }
+            else
+            if (abd)
+            {
+                if(abo != DragType.None)
+                {
+                    e.UseDefaultCursors = false;
+
+                    if(zj == ScheduleView.SingleDay)
+                    {
+                        this.SetDefaultCursor(Cursors.SizeNS);
+                    }
+                    else
+                    {
+                        this.SetDefaultCursor(Cursors.SizeWE);
+                    }
+                }
+                else
+                {
+                    e.UseDefaultCursors = true;
+                }
+            }
+        }
+
+
+        /// <summary>
+        /// The color of the grid lines.
+        /// </summary>
+        [Description("The color of the grid lines")]
+        public Color GridLineColor
+        {
+            get
+            {
+                // An empty aav means no colour was set, and a default is derived: a fixed colour
+                // for an Office2003 grid in the single-day view, otherwise ControlDark.
+                if (this.aav.IsEmpty)
+                {
+                    if(GetAreaStyle(ScheduleArea.GridLine) == Janus.Windows.Schedule.VisualStyle.Office2003 &&
+                        this.zj == ScheduleView.SingleDay)
+                        return Color.FromArgb(246, 219, 162);
+                    
+                    return SystemColors.ControlDark;
+                    
+                }
+                return this.aav;
+            }
+            set
+            {
+                if (this.aav != value)
+                {
+                    this.aav = value;
+                    this.Invalidate();
+                }
+            }
+        }
+        /// <summary>
+        /// Indicates whether GridLineColor differs from its default color.
+        /// </summary>
+        public bool ShouldSerializeGridLineColor()
+        {
+            // Only an explicitly set colour is serialized; the derived default is not.
+            return (!aav.IsEmpty);
+        }
+        /// <summary>
+        /// Reset GridLineColor value to default color.
+        /// </summary>
+        public void ResetGridLineColor()
+        {
+            // This goes through the setter, so the control repaints when a colour had been set.
+            GridLineColor = Color.Empty;
+        }
+        /// <summary>
+        /// Indicating  whether the appointment's start and end time will be shown when the appoitment is not fully displayed by the control.
+        /// </summary>
+        [DefaultValue(TimeHintOnAppointments.Automatic)]
+        [Description("Indicating whether the appointment's start and end time will be shown when the appointment is not fully displayed by the control.")]
+        public TimeHintOnAppointments ShowTimeHintOnAppointments
+        {
+            get
+            {
+                return this.abk;
+            }
+            set
+            {
+                if(this.abk != value)
+                {
+                    this.abk= value;
+                    this.Invalidate();
+                }
+            }
+        }
+        private bool FirstRecurrencePatternVisible(ArrayList appointments)
+        {
+            // Returns true only when abp.startDate equals aax and at least one listed day is
+            // missing from zf. An empty list gives false, and every item must be a DateTime or the
+            // cast throws.
+            if (this.abp.startDate == this.aax)
+                foreach (DateTime day in appointments)
+                    if (!this.zf.Contains(day))
+                        return true;
+            return false;
+        }
+
+
+        protected override void OnGotFocus(EventArgs e)
+        {
+            // abl stops repeated focus notifications from re-running the base handler and
+            // repainting.
+            if (!this.abl)
+            {
+                base.OnGotFocus(e);
+                Invalidate();
+                this.abl = true;
+            }
+        }
+
+        protected override void OnLostFocus(EventArgs e)
+        {
+            // Focus moving to a child control does not count as a loss. abl stays set, so
+            // regaining focus from the child does not repaint again.
+            if (!this.ContainsFocus)
+            {
+                base.OnLostFocus(e);
+                Invalidate();
+                this.abl = false;
+            }
+        }
+
+        protected override void OnDragOver(DragEventArgs e)
+        {
+            base.OnDragOver (e);
+
+            if (this.abd && this.abo == DragType.None)
+            {
+                // Copy needs Control alone; Control together with Shift or Alt still gives Move.
+                if (this.abc && ModifierKeys == Keys.Control)
+                {
+                    e.Effect = DragDropEffects.Copy;
+                }
+                else
+                {
+                    e.Effect = DragDropEffects.Move;
+                }
+            }
+        }
+
+        protected override void OnFontChanged(EventArgs e)
+        {
+            base.OnFontChanged(e);
+
+            // The time scale rows are recalculated before RecalculateLayout runs, so the layout
+            // uses the new font.
+            if (this.zj == ScheduleView.SingleDay)
+                this.CalculateTimeScaleRows();
+
+            this.RecalculateLayout();
+        }
+
+        /// <summary>
+        /// Determines if the specified key is a regular input key or a special key that requires preprocessing.
+        /// </summary>
+        /// <param name="keyData"></param>
+        /// <returns>true if the specified key is a regular input key; otherwise, false.</returns>
+        protected override bool IsInputKey(Keys keyData)
+        {
+            if (keyData == Keys.Down || keyData == Keys.Up ||
+                keyData == Keys.Left || keyData == Keys.Right)
+            {
+                // While agy is set, arrow keys are not input keys and are left to dialog key
+                // processing instead of reaching OnKeyDown.
+                return (!this.agy);
+            }
+            else
+                return base.IsInputKey (keyData);
+        }
+
+        protected override bool IsInputChar(char charCode)
+        {
+            // Letters and digits always count as input characters, so they reach the control
+            // rather than being taken as mnemonics.
+            if (char.IsLetterOrDigit(charCode))
+                return true;
+            return base.IsInputChar (charCode);
+        }
+
+
+
+        private void MoveDuringEditing(TimeSpan delta, Keys keyData)
+        {
+            // A zero delta comes from keys with no move, or from a border date equal to abn. It
+            // leaves everything untouched.
+            if (delta != TimeSpan.Zero)
+            {
+                DateTime start;
+                DateTime end;
+                if (this.zj == ScheduleView.SingleDay)
+                {
+                    DateTime now;
+                    if (keyData == Keys.Up || keyData == Keys.Down)
+                    {
+                        now = this.aca.Date;
+                        DateTime day = now;
+                        now = this.aca.Add(delta);
+                        // Up and Down never cross midnight or leave the DayStartHour to DayEndHour
+                        // band. For example, with yy 30 and DayStartHour 8, pressing Up at 08:00
+                        // gives 07:30; 7.5 is below 8, so nothing moves.
+                        if (day == now.Date)
+                        {
+                            start = this.aca.Add(delta);
+                            end = start.AddMinutes(this.yy);
+                            if (start.TimeOfDay.TotalHours >= this.DayEndHour || start.TimeOfDay.TotalHours < this.DayStartHour)
+                            {
+                                return;
+                            }
+                        }
+                        else
+                        {
+                            return;
+                        }
+                    }
+                    else
+                    {
+                        start = this.aca.Add(delta);
+                        end = start.AddMinutes(this.yy);
+
+                        if (keyData == Keys.Left)
+                        {
+                            // Moving Left into a date outside zf steps the view back. In WorkWeek
+                            // the selection is then rebuilt on the last date of zf, with the same
+                            // time of day and the same length.
+                            if (!this.zf.Contains(end.Date))
+                            {
+                                this.MovePrevious();
+                                //we need to remake the following computations
+                                if (this.View == ScheduleView.WorkWeek)
+                                {
+                                    try
+                                    {
+                                        TimeSpan newStartDelta = end.Subtract(start);
+                                        now = this.zf[this.zf.Count - 1].Date;
+                                        start = now.Add(start.TimeOfDay);
+                                        end = start.Add(newStartDelta);
+                                    }
+                                    catch
+                                    {
+                                    }
+                                }
+                            }
+                        }
+                        else
+                            if (!this.zf.Contains(start.Date))
+                            {
+                                this.MoveNext();
+                                //we need to remake the following computations
+                                if (this.View == ScheduleView.WorkWeek)
+                                {
+                                    TimeSpan newStartDelta = end.Subtract(start);
+                                    now = this.ze.Date;
+                                    start = now.Add(start.TimeOfDay);
+                                    end = start.Add(newStartDelta);
+                                }
+                            }
+                    }
+                }
+                else
+                {
+                    start = this.aca.Add(delta);
+                    // Outside the single-day view, a selection is always one whole day long.
+                    end = start.AddDays(1);               
+                }
+
+                // Moves that would leave the aev to aeu range are dropped, and the selection stays
+                // as it was.
+                if (start < this.aev)
+                {
+                    return;
+                }
+                if (end.Date > this.aeu)
+                {
+                    return;
+                }
+
+                // abn must hold the new start before HandleMenu runs, because HandleMenu compares
+                // it with DateRange to decide whether to scroll.
+                this.aca = start;
+                this.abn = start;
+
+                this.InitializeAppointmentEditing(new DateRange(start, end));
+                this.HandleMenu(keyData);
+
+                Invalidate();
+            }
+        }
+
+        private void HandleMenu(Keys keyData)
+        {
+            #region Normal selection
+            if (this.zj != ScheduleView.SingleDay)
+            {
+                switch (keyData)
+                {
+                    case Keys.Left:
+                    case Keys.Up:
+                    case Keys.Shift | Keys.Left:
+                    case Keys.Shift | Keys.Up:
+                        if (this.abn.Date < this.DateRange.Start.Date)
+                        {
+                            this.EnsureVisible(acm - 1);
+                            this.GetVerticalScroll().SetCoordinate(this.acm);
+                        }
+                        break;
+                    case Keys.Right:
+                    case Keys.Down:
+                    case Keys.Shift | Keys.Right:
+                    case Keys.Shift | Keys.Down:
+                        if (this.abn > this.DateRange.End)
+                        {
+                            this.EnsureVisible(acm + 1);
+                            this.GetVerticalScroll().SetCoordinate(this.acm);
+                        }
+                        break;
+                }
+            }
+            #endregion // #region Normal selection
+            #region Day view
+            else
+            {
+                // The threshold is acg plus one yy-minute step per vertical scroll position. For
+                // example, acg 08:00, position 4 and yy 30 give 10:00, and a selection ending
+                // after that scrolls down one row.
+                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.GetVerticalScroll().GetPosition() * this.yy, 0));
+                if (this.abu.End.TimeOfDay > extendedStartTOD)
+                {
+                    this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
+                }
+                else if (this.abu.End.TimeOfDay == TimeSpan.Zero)
+                {
+                    // An end at exactly midnight that is later than the start means the selection
+                    // runs to the end of the day, which also scrolls down one row. A zero-length
+                    // range at midnight does not scroll.
+                    if (this.abu.End > this.abu.Start)
+                    {
+                        this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
+                    }
+                }
+                else
+                {
+                    if (this.abu.Start.TimeOfDay < this.acg)
+                    {
+                        this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() - 1);
+                    }
+                }
+
+                if (this.agx > 1)
+                {
+                    int offsetIndex = 1;
+
+                    if (IsGroupingOrganizerMode())
+                        offsetIndex = 1 * yz.Count;
+
+                    int dayColumnWithAppointment = 0;
+                    bool found = false;
+                    foreach (DateTime day in zf)
+                    {
+                        if (day.Date == abu.Start.Date)
+                        {
+                            found = true;
+                            break;
+                        }
+                        else
+                            ++dayColumnWithAppointment;
+                    }
+                    if (found)
+                    {
+                        int offset = this.GetHorizontalScroll().GetCoordinate();
+                        if (offset > 0)
+                        {
+                            if (yz.Count > 0)
+                            {
+                                // This reduces the offset to its remainder modulo yz.Count. For
+                                // example, in grouping mode with 3 owners, offset 4 and day index
+                                // 2, the coordinate is 3 * 2 + 1 = 7.
+                                while (offset >= yz.Count)
+                                    offset -= yz.Count;
+
+                            }
+                            else
+                                --offset;
+                        }
+
+                        this.GetHorizontalScroll().SetCoordinate(offsetIndex * dayColumnWithAppointment + offset);
+                    }
+                }
+
+
+            }
+            #endregion // #region Day view
+        }
+        private DateTime GetBorderDate(bool isLeft, DayColumn scale)
+        {
+            DateTime dt;
+            if (isLeft)
+            {
+                dt = this.GetDateAt (this.ClientRectangle.Left + 1, scale.PartitionRectangle.Top);
+                if (dt != this.abn.Date)
+                    return dt;
+
+                this.EnsureVisible(acm - 1);
+                this.GetVerticalScroll().SetCoordinate(this.acm);
+                // Update(null) must follow the scroll so that GetDateAt reads the scrolled layout
+                // rather than the old one.
+                this.Update(null);
+
+                dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
+                // When the re-read date is not later than abn's date, abn itself is returned. The
+                // caller then gets a zero delta and nothing moves.
+                if (dt > this.abn.Date)
+                    return dt;
+                else
+                    return this.abn;
+            }
+            else
+            {
+                dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
+                if (dt != this.abn.Date)
+                    return dt;
+
+                this.EnsureVisible(acm + 1);
+                this.GetVerticalScroll().SetCoordinate(this.acm);
+                // Same as above: repaint before re-reading the border date.
+                this.Update(null);
+
+                dt = this.GetDateAt (this.ClientRectangle.Left + 1, scale.PartitionRectangle.Top);
+
+                if (dt > this.abn.Date)
+                    return dt;
+                else
+                    return this.abn;
+            }
+        }
+
+
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            // KeyDown event handlers run first and can set Handled to skip the built-in handling.
+            base.OnKeyDown (e);
+            if (e.Handled)
+                return;
+            
+            // Delete needs abq set and agf clear.
+            if (e.KeyData == Keys.Delete && this.abq && !this.agf)
+            {
+                for (int appointmentIndex = 0; appointmentIndex < this.aez.Count; appointmentIndex++)
+                {
+                    ScheduleAppointment selectedAppointment = this.aez[appointmentIndex];
+                    selectedAppointment.Delete();
+                    // Delete can remove the appointment from aez. The index is then stepped back
+                    // so the item that slides into this slot is not skipped, and whatever remains
+                    // is cleared after the loop.
+                    if (!this.aez.Contains(selectedAppointment))
+                    {
+                        appointmentIndex--;
+                    }
+                }
+                this.aez.Clear();
+                Invalidate();
+                return;
+            }
+
+            //ignore keys when activeDateTime has not been set. i.e. no appointment has been selected by the user
+            if (this.aca != DateTime.MinValue && !this.agf)
+            {
+                TimeSpan delta = TimeSpan.Zero;
+                switch (e.KeyData)
+                {
+                    case Keys.Left:
+                        if (this.zj == ScheduleView.WeekView)
+                        {
+                            DayColumn scale = this.GetDayColumn(this.abn.Date);
+                            if (scale != null)
+                            {
+                                // In the week view, Left and Right jump to the day at the visible
+                                // border, or across it after scrolling one row. The delta is the
+                                // whole-day difference.
+                                DateTime newEndDate = this.GetBorderDate(true, scale);
+                                delta = newEndDate.Date - this.abn.Date;
+                            }
+                            else
+                                return;
+                        }
+                        else
+                        {
+                            if (this.zj == ScheduleView.SingleDay)
+                            {
+                                DayColumn dayColumn;
+
+                                if (this.IsGroupingOrganizerMode())
+                                    dayColumn = this.GetDayColumnEx(this.abn.Date, this.CurrentOwner);
+                                else
+                                    dayColumn = this.GetDayColumn(this.abn.Date);
+
+                                if (dayColumn != null &&  dayColumn.GetIndex() > 0)
+                                {
+                                    int dayPartitionIndex = dayColumn.GetIndex() - 1;
+                                    DayColumn targetColumn = this.acj.GetItemByScaleIndex(dayPartitionIndex);
+                                    if (targetColumn != null)
+                                    {
+                                        if (this.IsGroupingOrganizerMode())
+                                            this.CurrentOwner = targetColumn.GetOwner();
+
+                                        // In the single-day view, Left first steps one column back
+                                        // within acj. It keeps the time of day and a yy-minute
+                                        // span, and in grouping mode the column's owner becomes
+                                        // CurrentOwner.
+                                        this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
+                                        this.abn = this.aca;
+                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                                        this.Invalidate();
+
+                                        // Scroll only when the new column lies to the left of the
+                                        // view, making it the first visible column.
+                                        if (this.GetHorizontalScroll().GetCoordinate() > dayPartitionIndex)
+                                            this.GetHorizontalScroll().SetCoordinate(dayPartitionIndex);
+
+                                        return;
+                                    }
+                                }
+                            }
+                            // This is reached at the first column or when no column matches.
+                            // MoveDuringEditing then moves a whole day.
+                            delta = new TimeSpan(-1, 0, 0, 0);
+                        }
+                        break;
+                    case Keys.Right:
+                        if (this.zj == ScheduleView.WeekView)
+                        {
+                            DayColumn scale = this.GetDayColumn(this.abn.Date);
+                            if (scale != null)
+                            {
+                                DateTime newStartDate = this.GetBorderDate(false, scale);
+                                delta = newStartDate.Date - this.abn.Date;
+                            }
+                            else
+                                return;
+                        }
+                        else
+                        {
+                            if (this.zj == ScheduleView.SingleDay)
+                            {
+                                DayColumn dayColumn;
+
+                                if (this.IsGroupingOrganizerMode())
+                                    dayColumn = this.GetDayColumnEx(this.abn.Date, this.CurrentOwner);
+                                else
+                                    dayColumn = this.GetDayColumn(this.abn.Date);
+
+                                if (dayColumn != null &&  dayColumn.GetIndex() < this.acj.Count - 1)
+                                {
+                                    int newScaleIndex = dayColumn.GetIndex() + 1;
+                                    DayColumn targetColumn = this.acj.GetItemByScaleIndex(newScaleIndex);
+                                    if (targetColumn != null)
+                                    {
+                                        if (this.IsGroupingOrganizerMode())
+                                            this.CurrentOwner = targetColumn.GetOwner();
+
+                                        this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
+                                        this.abn = this.aca;
+                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                                        this.Invalidate();
+
+                                        // This keeps the new column inside the DayColumns-wide
+                                        // window. For example, with coordinate 0, DayColumns 3 and
+                                        // new index 3, 0 + 3 - 1 < 3, so the coordinate becomes 1.
+                                        if (this.GetHorizontalScroll().GetCoordinate() + this.DayColumns - 1 < newScaleIndex)
+                                            this.GetHorizontalScroll().SetCoordinate(newScaleIndex - this.DayColumns + 1);
+
+                                        return;
+                                    }
+                                }
+                            }
+                            // This is reached at the last column or when no column matches, and
+                            // moves a whole day.
+                            delta = new TimeSpan(1, 0, 0, 0);
+                        }
+                        break;
+                    case Keys.Up:
+                        // Up and Down step a week in the month view, a day in the week view, and
+                        // yy minutes in the other views.
+                        if (this.zj == ScheduleView.MonthView)
+                        {
+                            delta = new TimeSpan(-7, 0, 0, 0);
+                        }
+                        else if (this.zj == ScheduleView.WeekView)
+                        {
+                            delta = new TimeSpan(-1, 0, 0, 0);
+                        }
+                        else
+                        {
+                            delta = new TimeSpan(0, -this.yy, 0);
+                        }
+                        break;
+                    case Keys.Down:
+                        if (this.zj == ScheduleView.MonthView)
+                        {
+                            delta = new TimeSpan(7, 0, 0, 0);
+                        }
+                        else if (this.zj == ScheduleView.WeekView)
+                        {
+                            delta = new TimeSpan(1, 0, 0, 0);
+                        }
+                        else
+                        {
+                            delta = new TimeSpan(0, this.yy, 0);
+                        }
+                        break;
+                }
+                this.MoveDuringEditing(delta, e.KeyData);
+            }
+        }
+
+
+
+        private void EnsureSelectionDateRange()
+        {
+            // The selection is clamped into aev..aeu before it is clipped to the shown days.
+            if (this.abu.Start < this.aev)
+            {
+                this.SetSelectionDateRange(this.aev, this.SelectedDays.End);
+            }
+            if (this.abu.End.Date > this.aeu)
+            {
+                this.SetSelectionDateRange(this.SelectedDays.Start, this.aeu);
+            }
+
+            // Skipped when zf is empty or abm is set.
+            if (this.zf.Count > 0 && !this.abm)
+            {
+                // If aca's date is not shown, aca moves to the first shown day, but never before
+                // aev. The single-day view keeps aca's time of day and a yy-minute span.
+                if (!this.zf.Contains(this.aca.Date))
+                {
+                    if (this.zj != ScheduleView.SingleDay)
+                    {
+                        if (this.zf[0] >= this.aev)
+                            this.aca = this.zf[0];
+                        else
+                            this.aca = this.aev.Date;
+                        
+                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddDays(1)));
+                    }
+                    else
+                    {
+                        this.aca = this.zf[0].Add(this.aca.TimeOfDay);
+                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                    }
+                    this.abn = this.aca;
+                }
+                else
+                {
+                    DateTime start = this.abu.Start;
+                    DateTime end = this.SelectedDays.End;
+
+                    if (!this.zf.Contains(this.abu.Start.Date))
+                    {
+                        start = this.zf[0];
+                    }
+                    if (!this.zf.Contains(this.abu.End.Date))
+                    {
+                        // The end is exclusive, so it is the day after the last shown date. For
+                        // example, a last shown date of the 14th gives an end of the 15th at
+                        // 00:00.
+                        end = this.zf[this.zf.Count - 1].AddDays(1);
+                    }
+
+                    this.SetSelectionDateRange(start, end);
+                }
+            }
+        }
+        private ScheduleAppointment GetAppointmentAfter(ScheduleAppointment appointment, bool isAfter, DateTime appointmentsStartDate)
+        {
+            if (appointment == null)
+            {
+                if (appointmentsStartDate != DateTime.MinValue)
+                {
+                    if (isAfter)
+                    {
+                        foreach (ScheduleAppointment item in this.zs)
+                        {
+                            if (item.StartTime.Date >= appointmentsStartDate.Date &&
+                                item.StartTime.TimeOfDay >= appointmentsStartDate.TimeOfDay)
+                                return item;
+                        }
+                    }
+                    else
+                    {
+                        TimeSpan availableTime;
+                        ScheduleAppointment foundAppointment = null;
+
+                        availableTime = appointmentsStartDate.TimeOfDay;
+                        foreach (ScheduleAppointment item in this.zs)
+                        {
+                            if (item.StartTime.Date >= appointmentsStartDate.Date)
+                            {
+                                if (item.StartTime.TimeOfDay <= availableTime)
+                                {
+                                    foundAppointment = item;
+                                    availableTime = item.StartTime.TimeOfDay;
+                                }
+                            }
+                        }
+
+                        if (foundAppointment != null)
+                        {
+                            return foundAppointment;
+                        }
+                    }
+                }
+
+                // Falls back to the first or last item. Both callers check that zs is non-empty
+                // first, since zs[0] would throw on an empty list.
+                if (isAfter)
+                    return (ScheduleAppointment)this.zs[0];
+                else
+                    return (ScheduleAppointment)this.zs[this.zs.Count - 1];
+            }
+
+
+            ScheduleAppointment previousAppointment = null;
+            ScheduleAppointment currentAppointment = null;
+            int index;
+
+            for (index = 0; index < this.zs.Count; index++)
+            {
+                currentAppointment = (ScheduleAppointment)this.zs[index];
+
+                if (appointment == currentAppointment)
+                {
+                    // Going backward returns the item before the match, which is null when the
+                    // match is first.
+                    if (!isAfter)
+                        return previousAppointment;
+
+
+                    // Past the last item, selection moves on through SelectNextAppointment and
+                    // null is returned.
+                    if (index <= this.zs.Count - 2)
+                        return (ScheduleAppointment)this.zs[index + 1];
+                    else
+                    {
+                        this.SelectNextAppointment(isAfter);
+                        return null;
+                    }
+
+                }
+                else
+                {
+                    previousAppointment = currentAppointment;
+                }
+            }
+
+            // An appointment not found in zs triggers SelectNextAppointment only when a start date
+            // was given.
+            if (appointmentsStartDate != DateTime.MinValue)
+            {
+                this.SelectNextAppointment(isAfter);
+            }
+
+            return null;
+        }
+        private void SelectNextAppointment(bool isAfter)
+        {
+            DayColumn dayColumn = null;
+            ExactAppointmentRectangle nextAppointmentRectangle = null;
+            DateTime start = DateTime.MinValue;
+
+            // Forward scans columns from the first, backward from the last. Either way, the first
+            // appointment of the first column that has one is selected, and forward reloads zs per
+            // column only in the single-day view.
+            if (isAfter)
+            {
+                for (int index = 0; index < this.acj.Count; index++)
+                {
+                    dayColumn = this.acj.GetItemByScaleIndex(index);
+
+                    if (this.zj == ScheduleView.SingleDay)
+                    {
+                        if (this.agu)
+                            this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                        else
+                            this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+                    }
+
+                    if (this.zs.Count > 0)
+                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+
+                    if (nextAppointmentRectangle != null)
+                    {
+                        if (this.agu)
+                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+
+                        // The selection starts no earlier than the column's date. For example, an
+                        // appointment from 22:00 the day before, shown in this column, gives a
+                        // selection at 00:00 lasting yy minutes.
+                        start = dayColumn.GetDate();
+                        if (nextAppointmentRectangle.GetAppointment().StartTime > start)
+                            start = nextAppointmentRectangle.GetAppointment().StartTime;
+
+                        this.SetSelectionDateRange(start, start.AddMinutes(this.yy));
+                        break;
+                    }
+                }
+            }
+            else
+            {
+                for (int index = this.acj.Count - 1; index >= 0; index--)
+                {
+                    dayColumn = this.acj.GetItemByScaleIndex(index);
+
+                    if (this.agu)
+                        this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                    else
+                        this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+
+                    if (this.zs.Count > 0)
+                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+
+                    if (nextAppointmentRectangle != null)
+                    {
+                        if (this.agu)
+                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+
+                        start = dayColumn.GetDate();
+                        if (nextAppointmentRectangle.GetAppointment().StartTime > start)
+                            start = nextAppointmentRectangle.GetAppointment().StartTime;
+
+                        this.SetSelectionDateRange(start, start.AddMinutes(this.yy));
+                        break;
+                    }
+                }
+            }
+
+            if (this.IsGroupingOrganizerMode())
+            {
+                EnsureVisible(this.abu.Start, this.CurrentOwner);
+            }
+            else
+            {
+                EnsureVisible(this.abu.Start);
+            }
+
+            // With abz cleared, the next SelectNextAppointmentRow starts from abu.Start.
+            this.abz = null;
+
+            this.Invalidate();
+        }
+        private bool SelectNextAppointmentRow(bool isAfter)
+        {
+            bool isValid = false;
+            ScheduleAppointment nextAppointment = null;
+            DateTime appointmentsStartDayTime = this.abu.Start;
+
+
+
+            // With abz set, the search continues from its appointment. Without an editing
+            // appointment, the call reports success and moves nothing.
+            if (this.abz != null)
+            {
+                nextAppointment = this.abz.GetAppointment();
+                appointmentsStartDayTime = nextAppointment.StartTime;
+                if (!this.HasEditingAppointment())
+                    return true;
+            }
+
+            ExactAppointmentRectangle nextAppointmentRectangle = null;
+            DayColumn selectedDayColumn = null;
+
+            if (this.IsGroupingOrganizerMode())
+            {
+                selectedDayColumn = this.GetDayColumnEx(appointmentsStartDayTime, this.afi);
+
+                // No column holds the start time, so all columns are scanned instead.
+                if (selectedDayColumn == null)
+                {
+                    this.SelectNextAppointment(isAfter);
+                    return true;
+                }
+
+                this.zs = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate(), selectedDayColumn.GetOwner()).GetAppointments();
+
+            }
+            else
+            {
+                selectedDayColumn = this.GetDayColumn(appointmentsStartDayTime);
+
+                if (selectedDayColumn == null)
+                {
+                    this.SelectNextAppointment(isAfter);
+                    return true;
+                }
+
+                this.zs = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate()).GetAppointments();
+
+            }
+
+            DayColumn startDayColumn = selectedDayColumn;
+
+            if (this.zs.Count > 0)
+            {
+                nextAppointmentRectangle = this.GetExactAppointmentRectangle(this.GetAppointmentAfter(nextAppointment, isAfter, appointmentsStartDayTime));
+                isValid = true;
+            }
+
+            // Nothing further in this column, so scan the following columns, taking their first
+            // appointment, or the preceding ones, taking their last.
+            if (nextAppointmentRectangle == null)
+            {
+                if (isAfter)
+                {
+                    for (int columnIndex = selectedDayColumn.GetIndex() + 1; columnIndex < this.acj.Count; columnIndex++)
+                    {
+
+                        startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
+                        if (this.agu)
+                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                        else
+                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+
+
+                        if (this.zs.Count > 0)
+                        {
+                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+                            isValid = true;
+                        }
+
+                        if (nextAppointmentRectangle != null)
+                        {
+
+                            if (this.agu)
+                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+
+                            break;
+                        }
+                    }
+                }
+                else
+                {
+                    for (int columnIndex = selectedDayColumn.GetIndex() - 1; columnIndex >= 0; columnIndex--)
+                    {
+
+                        startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
+                        if (this.agu)
+                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                        else
+                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+
+                        if (this.zs.Count > 0)
+                        {
+                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[this.zs.Count - 1]);
+                            isValid = true;
+                        }
+
+                        if (nextAppointmentRectangle != null)
+                        {
+                            if (this.agu)
+                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+
+                            break;
+                        }
+                    }
+                }
+            }
+
+            if (nextAppointmentRectangle != null)
+            {
+                this.aez.Reset();
+                ScheduleAppointment newTaskRef = nextAppointmentRectangle.GetAppointment();
+                this.abt = newTaskRef;
+                newTaskRef.Selected = true;
+                // Appointments longer than a day are brought into view by their column rather than
+                // by the appointment itself.
+                if (newTaskRef.Duration.TotalDays > 1)
+                {
+                    EnsureVisible(startDayColumn.GetDate(), startDayColumn.GetOwner());
+                }
+                else
+                {
+                    EnsureVisible(newTaskRef);
+                }
+
+                this.InitializeAppointmentEditing(nextAppointmentRectangle, newTaskRef.Text);
+
+            }
+            else
+            {
+                this.aez.Clear();
+                this.abt = null;
+                this.abz = null;
+                // The sound plays only when appointments were found but none lay in the direction
+                // of travel.
+                if (isValid)
+                    ScheduleUtility.PlayMessagingSound(this);
+            }
+
+            return isValid;
+        }
+
+        internal bool SelectNextAppRow(Keys keyData)
+        {
+            bool isValid = false;
+            // Tab steps forward; any other key, such as Shift+Tab, steps backward.
+            if (keyData == Keys.Tab)
+                isValid = true;
+
+            if (this.zj == ScheduleView.SingleDay)
+            {
+                if (this.SelectNextAppointmentRow(isValid))
+                    return true;
+            }
+            else
+            {
+                // Outside the single-day view, only the current zs is used, with no column scan. A
+                // null appointment starts from its first or last item.
+                if (this.zs != null && this.zs.Count > 0)
+                {
+                    ScheduleAppointment nextAppointment = null;
+                    if (this.abz != null)
+                    {
+                        nextAppointment = this.abz.GetAppointment();
+                        if (!this.HasEditingAppointment())
+                            return true;
+                    }
+
+                    ExactAppointmentRectangle nextAppointmentRectangle = this.GetExactAppointmentRectangle(this.GetAppointmentAfter(nextAppointment, isValid, DateTime.MinValue));
+
+
+                    if (nextAppointmentRectangle != null)
+                    {
+                        this.aez.Reset();
+                        this.abt = nextAppointmentRectangle.GetAppointment();
+                        nextAppointmentRectangle.GetAppointment().Selected = true;
+                        // The editor opens only when act is set; selecting and scrolling happen
+                        // either way.
+                        if (this.act)
+                            this.InitializeAppointmentEditing(nextAppointmentRectangle, nextAppointmentRectangle.GetAppointment().Text);
+
+                        EnsureVisible(nextAppointmentRectangle.GetAppointment().StartTime);
+                        return true;
+                    }
+                    else
+                    {
+                        this.aez.Clear();
+                        this.abt = null;
+                        this.abz = null;
+                    }
+                }
+            }
+            // False means there was nothing to step to.
+            return false;
+        }
+    }
+}

@@ -1,0 +1,1367 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using System.Drawing;
+using Janus.Windows.Common.Layouts;
+using System.Resources;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+using Janus.Windows.Schedule.Design;
+
+namespace Janus.Windows.Schedule
+{
+	/// <summary>
+	/// Represents a Schedule user control.
+	/// </summary>
+	public partial class Schedule : ScrollableBase, JNSAG, JNSAP, JNSAQ, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, JNSAH, ITextBoxOwner
+	{
+		protected override bool ProcessDialogKey(Keys keyData)
+		{
+			if (agy)
+			{
+				if (agw.a(keyData))
+				{
+					return true;
+				}
+			}
+			else
+			{
+				if (keyData == Keys.F4 && ag() && agn && zj != ScheduleView.DayView)
+				{
+					aH();
+					return true;
+				}
+				int num;
+				if (keyData == Keys.PageUp)
+				{
+					if (zj == ScheduleView.DayView)
+					{
+						k().d(k().f() - k().c());
+					}
+					else
+					{
+						num = k().f() - k().c();
+						// If num equals acm, acm is moved by one before g runs. k().d then
+						// receives acm, not num.
+						if (num == acm)
+						{
+							acm++;
+						}
+						g(num);
+						k().d(acm);
+					}
+					return true;
+				}
+				int num2;
+				if (keyData == Keys.PageDown)
+				{
+					if (zj == ScheduleView.DayView)
+					{
+						k().d(k().f() + k().c());
+					}
+					else
+					{
+						num2 = k().f() + k().c();
+						if (num2 == acm)
+						{
+							acm--;
+						}
+						g(num2);
+						k().d(acm);
+					}
+					return true;
+				}
+				DateTime dateTime2;
+				DateTime dateTime3;
+				DateTime dateTime4;
+				DateTime dateTime5;
+				DateTime dateTime;
+				if (keyData == Keys.End)
+				{
+					dateTime = abu.Start;
+					dateTime2 = dateTime.Date;
+					dateTime3 = DateTime.MinValue;
+					if (zj == ScheduleView.DayView)
+					{
+						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
+						// 30, the slot is 16:30–17:00.
+						dateTime3 = dateTime2.Add(aaq.Subtract(new TimeSpan(0, yy, 0)));
+						a(new DateRange(dateTime3, dateTime3.AddMinutes(yy)));
+						EnsureVisible(dateTime3);
+					}
+					else if (zj == ScheduleView.WeekView)
+					{
+						dateTime = ze;
+						dateTime3 = dateTime.Date.AddDays(6.0);
+						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
+					}
+					else
+					{
+						dateTime = abu.Start;
+						dateTime3 = e(dateTime.Date);
+						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
+					}
+					// Anchor and caret move only when a date was found. MinValue means no date.
+					if (dateTime3 > DateTime.MinValue)
+					{
+						abn = dateTime3;
+						aca = dateTime3;
+						Invalidate();
+					}
+					return true;
+				}
+				if (keyData == Keys.Home)
+				{
+					dateTime = abu.Start;
+					dateTime4 = dateTime.Date;
+					dateTime5 = DateTime.MinValue;
+					if (zj == ScheduleView.DayView)
+					{
+						dateTime5 = dateTime4.Add(aap);
+						a(new DateRange(dateTime5, dateTime5.AddMinutes(yy)));
+						EnsureVisible(dateTime5);
+					}
+					else if (zj == ScheduleView.WeekView)
+					{
+						dateTime5 = ze;
+						dateTime5 = dateTime5.Date;
+						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
+					}
+					else
+					{
+						dateTime = abu.Start;
+						dateTime5 = f(dateTime.Date);
+						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
+					}
+					if (dateTime5 > DateTime.MinValue)
+					{
+						abn = dateTime5;
+						aca = dateTime5;
+						Invalidate();
+					}
+					return true;
+				}
+				if (!abd)
+				{
+					bool flag = false;
+					TimeSpan timeSpan = TimeSpan.Zero;
+					if (keyData == Keys.Tab || keyData == (Keys.Shift | Keys.Tab))
+					{
+						if (zz)
+						{
+							if (b(keyData))
+							{
+								return true;
+							}
+							return base.ProcessDialogKey(keyData);
+						}
+					}
+					if (keyData == Keys.F2)
+					{
+						if (abz != null && !agf)
+						{
+							abz.ayq();
+						}
+						return true;
+					}
+					// Range extension by keyboard needs ace and a caret date other than MinValue.
+					if (!ace || abn == DateTime.MinValue)
+					{
+						return base.ProcessDialogKey(keyData);
+					}
+					// abm stays set while the key is handled. It is cleared before MovePrevious
+					// and MoveNext run, and again after the switch.
+					abm = true;
+					switch (keyData)
+					{
+					case Keys.Shift | Keys.Left:
+						if (zj == ScheduleView.WeekView)
+						{
+							JNSAA jnsaa = c(abn.Date);
+							if (jnsaa == null)
+							{
+								return true;
+							}
+							dateTime = a(true, jnsaa);
+							dateTime = dateTime.Date;
+							timeSpan = dateTime.Subtract(abn.Date);
+						}
+						else
+						{
+							timeSpan = TimeSpan.FromDays(-1.0);
+							if (zj == ScheduleView.DayView)
+							{
+								// In day view, stepping onto a day that is not in zf pages the
+								// view instead of extending the range.
+								if (!zf.Contains(abn.AddDays(-1.0).Date))
+								{
+									abm = false;
+									MovePrevious();
+									return true;
+								}
+							}
+						}
+						flag = true;
+						break;
+					case Keys.Shift | Keys.Right:
+						if (zj == ScheduleView.WeekView)
+						{
+							JNSAA jnsaa2 = c(abn.Date);
+							if (jnsaa2 == null)
+							{
+								return true;
+							}
+							dateTime = a(false, jnsaa2);
+							dateTime = dateTime.Date;
+							timeSpan = dateTime.Subtract(abn.Date);
+						}
+						else
+						{
+							timeSpan = TimeSpan.FromDays(1.0);
+							if (zj == ScheduleView.DayView && !zf.Contains(abn.AddDays(1.0).Date))
+							{
+								abm = false;
+								MoveNext();
+								return true;
+							}
+						}
+						flag = true;
+						break;
+					case Keys.Shift | Keys.Up:
+						if (zj == ScheduleView.DayView)
+						{
+							timeSpan = TimeSpan.FromMinutes(-yy);
+							dateTime = abu.Start;
+							if (dateTime.Hour == DayStartHour)
+							{
+								dateTime = abu.Start;
+								if (dateTime.Minute == 0)
+								{
+									return true;
+								}
+							}
+							// Shift+Up must not carry abn into the previous day while abn is still
+							// the start of the range.
+							if (abn.Date != abn.Add(timeSpan).Date && abn == abu.Start)
+							{
+								return true;
+							}
+						}
+						else
+						{
+							timeSpan = TimeSpan.FromDays(-7.0);
+						}
+						flag = true;
+						break;
+					case Keys.Shift | Keys.Down:
+						if (zj == ScheduleView.DayView)
+						{
+							timeSpan = TimeSpan.FromMinutes(yy);
+							dateTime = abu.End;
+							// Stops at DayEndHour, and also when End falls exactly on midnight,
+							// because the whole hours of TimeOfDay are then 0.
+							int num3 = (int)dateTime.TimeOfDay.TotalHours;
+							if (num3 == 0 || num3 >= DayEndHour)
+							{
+								return true;
+							}
+						}
+						else
+						{
+							timeSpan = TimeSpan.FromDays(7.0);
+						}
+						flag = true;
+						break;
+					}
+					abm = false;
+					if (flag)
+					{
+						// a(timeSpan) rejects moves outside aev and aeu. A zero offset, which
+						// comes from a key the switch did not handle, changes nothing but is still
+						// consumed.
+						if (a(timeSpan) && timeSpan != TimeSpan.Zero)
+						{
+							abn = abn.Add(timeSpan);
+							// abn has moved before the anchor aca, so the range runs from abn to
+							// the anchor plus one slot or day. If the anchor's day is no longer in
+							// zf, the anchor is reset to abn.Date.
+							if (abn < aca)
+							{
+								if (!zf.Contains(aca.Date))
+								{
+									aca = abn.Date;
+								}
+								if (zj == ScheduleView.DayView)
+								{
+									a(new DateRange(abn, aca.AddMinutes(yy)));
+								}
+								else
+								{
+									a(new DateRange(abn, aca.AddDays(1.0)));
+								}
+							}
+							else if (abn > aca)
+							{
+								// If the anchor's day has left zf, the anchor is placed on the day
+								// after abn.
+								if (!zf.Contains(aca.Date))
+								{
+									aca = abn.Date.AddDays(1.0);
+								}
+								if (zj == ScheduleView.DayView)
+								{
+									// If abn has only reached the current End, it steps once more
+									// so that the range actually grows by one slot.
+									if (abn == abu.End)
+									{
+										abn = abn.Add(timeSpan);
+									}
+									a(new DateRange(abu.Start, abn));
+								}
+								else
+								{
+									a(new DateRange(abu.Start, abn.AddDays(1.0)));
+								}
+							}
+							else if (abn == aca && zj == ScheduleView.DayView)
+							{
+								if (timeSpan < TimeSpan.Zero && keyData == (Keys.Shift | Keys.Up))
+								{
+									abn = abn.Add(timeSpan);
+									a(new DateRange(abn, abu.End));
+								}
+								else
+								{
+									a(new DateRange(abn, abn.AddMinutes(yy)));
+								}
+							}
+							else
+							{
+								a(new DateRange(abn, abn.AddDays(1.0)));
+							}
+							a(keyData);
+							w();
+							Invalidate();
+						}
+						return true;
+					}
+				}
+			}
+			return base.ProcessDialogKey(keyData);
+		}
+
+		/// <summary>
+		/// aev is compared with the full date and time, but aeu only with the date, so any time on
+		/// aeu's day passes.
+		/// </summary>
+		private bool a(TimeSpan offset)
+		{
+			DateTime dateTime = abn.Add(offset);
+			if (dateTime < aev || dateTime.Date > aeu)
+			{
+				return false;
+			}
+			return true;
+		}
+
+		private JNSS a(ScheduleAppointment appointment)
+		{
+			foreach (JNSS item in aeo)
+			{
+				if (item.a() == appointment)
+				{
+					return item;
+				}
+			}
+			if (zj == ScheduleView.DayView)
+			{
+				foreach (JNSS item2 in aep)
+				{
+					if (item2.a() == appointment)
+					{
+						return item2;
+					}
+				}
+			}
+			return null;
+		}
+
+		/// <summary>
+		/// In day view only x counts. Each rectangle is widened to start at 0 and is probed at its
+		/// own top, so the first column whose right edge lies past x wins. For example, X=50 and
+		/// W=100 becomes X=0 and W=150.
+		/// </summary>
+		private ScheduleAppointmentOwner c(int x, int y)
+		{
+			if (!ag())
+			{
+				return null;
+			}
+			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
+			foreach (JNSAA item in acj)
+			{
+				if (zj == ScheduleView.DayView)
+				{
+					empty = item.rz;
+					empty.Width += empty.Left;
+					empty.X = 0;
+					if (empty.Contains(x, item.rz.Top))
+					{
+						return item.a();
+					}
+				}
+				else if (item.rz.Contains(x, y))
+				{
+					return item.a();
+				}
+			}
+			return null;
+		}
+
+		/// <summary>
+		/// Returns the date alone inside acf, otherwise the date plus the row's time of day.
+		/// DateTime.MinValue means no hit, and any exception also yields MinValue.
+		/// </summary>
+		private DateTime a(System.Drawing.Point location)
+		{
+			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
+			try
+			{
+				foreach (JNSAA item in acj)
+				{
+					if (zj == ScheduleView.DayView)
+					{
+						empty = item.rz;
+						empty.Width += empty.Left;
+						empty.X = 0;
+						if (acf.Bounds.Contains(location) && empty.Contains(location.X, item.rz.Top))
+						{
+							return item.a().Date;
+						}
+						if (empty.Contains(location.X, item.rz.Top))
+						{
+							foreach (JNSAJ item2 in item.a())
+							{
+								empty = item2.uz;
+								empty.Width += empty.Left;
+								empty.X = 0;
+								if (empty.Contains(location.X, location.Y))
+								{
+									return item.a().Date.Add(item2.a().TimeOfDay);
+								}
+							}
+						}
+					}
+					else if (item.rz.Contains(location.X, location.Y))
+					{
+						return item.a().Date;
+					}
+				}
+				return DateTime.MinValue;
+			}
+			catch
+			{
+				return DateTime.MinValue;
+			}
+		}
+
+		private JNSAA b(System.Drawing.Point location)
+		{
+			foreach (JNSAA item in acj)
+			{
+				if (item.rz.Contains(location.X, location.Y))
+				{
+					return item;
+				}
+			}
+			return null;
+		}
+
+		/// <summary>
+		/// Indicates whether an appointment should be deleted when the user press the delete key.
+		/// Default: True.
+		/// </summary>
+		[Category("Behavior"), Description("Indicates whether deletes of appointments are allowed when the user press the delete key"), DefaultValue(true)]
+		public bool AllowDelete
+		{
+			get
+			{
+				return abq;
+			}
+			set
+			{
+				abq = value;
+			}
+		}
+
+		/// <summary>
+		/// Discards the editor without copying its text back. If the appointment passed is agg, it
+		/// is also removed from Appointments.
+		/// </summary>
+		internal void b(ScheduleAppointment appointment)
+		{
+			if (abs != null)
+			{
+				a((Control)abs, true);
+				agf = false;
+				abs.Dispose();
+				abs = null;
+				if (appointment == agg)
+				{
+					Appointments.Remove(agg);
+				}
+				agg = null;
+				Invalidate(true);
+				JNSAD.a(this);
+			}
+		}
+
+		internal void b(JNSS item)
+		{
+			if (abz != null && abz != item)
+			{
+				z();
+			}
+		}
+
+		internal void a(JNSS item, string text)
+		{
+			// If the text matches ignoring case, the appointment's own casing is used. The caret
+			// is placed at the end.
+			bool flag = string.Compare(item.a().Text, text, ignoreCase: true) == 0;
+			if (b(item.a(), text))
+			{
+				if (flag)
+				{
+					text = item.a().Text;
+				}
+				a(new JNSAC(this, item.a(), xy));
+				if (zj == ScheduleView.DayView && aep.Contains(item))
+				{
+					acf.Controls.Add(abs);
+				}
+				else
+				{
+					Controls.Add(abs);
+				}
+				agf = true;
+				abz = item;
+				// The Graphics object is disposed even if item.a throws.
+				System.Drawing.Graphics val = CreateGraphics();
+				try
+				{
+					item.a(val, abs);
+				}
+				finally
+				{
+					if (val != null)
+					{
+						val.Dispose();
+					}
+				}
+				abs.sd.BackColor = item.ky;
+				abs.sd.ForeColor = item.kz;
+				abs.sd.Text = text;
+				((TextBoxBase)abs.sd).SelectionStart = text.Length;
+				((TextBoxBase)abs.sd).ScrollToCaret();
+				JNSAD.a(abs.sd);
+			}
+			else
+			{
+				abz = item;
+			}
+		}
+
+		/// <summary>
+		/// Raises ValidatingAppointmentText. When it is canceled, the editor stays open and false
+		/// is returned. Returns true when no editor exists.
+		/// </summary>
+		internal bool x()
+		{
+			if (abs != null)
+			{
+				ScheduleAppointment schedAppointment = abs.sf;
+				string text = abs.sd.Text;
+				ValidatingAppointmentTextEventArgs validatingAppointmentTextEventArgs = new ValidatingAppointmentTextEventArgs(schedAppointment, text);
+				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
+				if (!validatingAppointmentTextEventArgs.Cancel)
+				{
+					a((JNSAC)null);
+				}
+				else
+				{
+					JNSAD.a(abs.sd);
+				}
+				return !validatingAppointmentTextEventArgs.Cancel;
+			}
+			return true;
+		}
+
+		internal JNSAC y()
+		{
+			return abs;
+		}
+
+		/// <summary>
+		/// A null editor is ignored unless abr is set. Before the old editor is disposed, its text
+		/// is written to its appointment.
+		/// </summary>
+		internal void a(JNSAC editor)
+		{
+			if (abs != editor)
+			{
+				if (editor == null && !abr)
+				{
+					return;
+				}
+				if (abs != null)
+				{
+					abr = false;
+					a((Control)abs, true);
+					abs.sf.Text = abs.sd.Text;
+					y(abs.sf);
+					agf = false;
+					agg = null;
+					if (abs != null)
+					{
+						abs.Dispose();
+						abs = null;
+					}
+					Invalidate(true);
+				}
+				abr = true;
+				if (editor == null)
+				{
+					agf = false;
+				}
+				abs = editor;
+				if (abs != null)
+				{
+					a((Control)abs, false);
+				}
+			}
+		}
+
+		/// <summary>
+		/// The appointment is deselected only when validation accepted the text.
+		/// </summary>
+		internal void z()
+		{
+			if (agf && abs != null)
+			{
+				ScheduleAppointment sf = abs.sf;
+				if (x())
+				{
+					sf.Selected = false;
+				}
+			}
+		}
+
+		internal void c(ScheduleAppointment appointment)
+		{
+			try
+			{
+				if (Control.ModifierKeys == Keys.Control)
+				{
+					if (!ace)
+					{
+						aez.a();
+					}
+					else if (ag() && CurrentOwner != null && !CurrentOwner.a(appointment.Owner))
+					{
+						aez.a();
+					}
+					abt = appointment;
+					appointment.Selected = !appointment.Selected;
+				}
+				else if (Control.ModifierKeys == Keys.Shift)
+				{
+					if (abt == null || !ace)
+					{
+						aez.a();
+						abt = appointment;
+						m(appointment);
+					}
+					else
+					{
+						ArrayList arrayList = (ag() ? zb.a(abt, appointment, CurrentOwner.Value) : zb.a(abt, appointment));
+						// abt is kept across aez.a() so that the Shift anchor survives the
+						// clearing of the selection.
+						ScheduleAppointment scheduleAppointment = abt;
+						aez.a();
+						abt = scheduleAppointment;
+						if (arrayList.Count > 0)
+						{
+							foreach (ScheduleAppointment item in arrayList)
+							{
+								m(item);
+							}
+						}
+					}
+				}
+				else if (!aez.Contains(appointment))
+				{
+					if (aez != null)
+					{
+						aez.a();
+					}
+					abt = appointment;
+					m(appointment);
+				}
+			}
+			catch
+			{
+			}
+		}
+
+		internal bool a(ThemedArea area)
+		{
+			if (afg && (ThemedAreas & area) != 0)
+			{
+				return true;
+			}
+			return false;
+		}
+
+		/// <summary>
+		/// Gets or sets a range of selected dates.
+		/// </summary>
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+		public DateRange SelectedDays
+		{
+			get
+			{
+				return abu;
+			}
+			set
+			{
+				// aca is reassigned after w(), so the anchor always ends on the new Start.
+				if (abu.Start != value.Start || abu.End != value.End)
+				{
+					abu = value;
+					OnSelectedDaysChanged(EventArgs.Empty);
+					aca = abu.Start;
+					w();
+					aca = abu.Start;
+					Invalidate();
+				}
+			}
+		}
+
+		private void a(DateTime start, DateTime end)
+		{
+			a(new DateRange(start, end));
+		}
+
+		/// <summary>
+		/// Unlike SelectedDays, this does not touch aca, call w() or invalidate.
+		/// </summary>
+		private void a(DateRange range)
+		{
+			if (abu.Start != range.Start || abu.End != range.End)
+			{
+				abu = range;
+				OnSelectedDaysChanged(EventArgs.Empty);
+			}
+		}
+
+		/// <summary>
+		///   Represents the time for the first visible row in the Schedule control.
+		/// </summary>
+		[Description("Represents the time for the first visible row in the Schedule control.")]
+		public TimeSpan FirstVisibleTime
+		{
+			get
+			{
+				if (zj == ScheduleView.DayView)
+				{
+					if (aci != null)
+					{
+						return aci.a().TimeOfDay;
+					}
+					return abv;
+				}
+				return TimeSpan.Zero;
+			}
+			set
+			{
+				// The value is clamped only when it differs from abv. An equal value still resets
+				// aci and aco and calls an().
+				if (abv != value)
+				{
+					value = b(value);
+					abv = value;
+					aci = null;
+					aco = -1;
+					an();
+				}
+				else
+				{
+					abv = value;
+					aci = null;
+					aco = -1;
+					an();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Clamps to the visible hours. With DayStartHour 8, 06:30 becomes 08:00. With DayEndHour
+		/// 18 and yy 30, 19:00 becomes 17:30, while 18:45 passes unchanged because its whole hour
+		/// is not &gt; 18.
+		/// </summary>
+		private TimeSpan b(TimeSpan time)
+		{
+			if ((int)time.TotalHours < DayStartHour)
+			{
+				return new TimeSpan(DayStartHour, 0, 0);
+			}
+			if ((int)time.TotalHours > DayEndHour)
+			{
+				return new TimeSpan(DayEndHour - 1, 60 - yy, 0);
+			}
+			return time;
+		}
+
+		public bool ShouldSerializeFirstVisibleTime()
+		{
+			// 08:00 matches the value set by ResetFirstVisibleTime.
+			return !FirstVisibleTime.Equals(new TimeSpan(8, 0, 0));
+		}
+
+		public void ResetFirstVisibleTime()
+		{
+			FirstVisibleTime = new TimeSpan(8, 0, 0);
+		}
+
+		/// <summary>
+		///   Gets the last visible time in the Schedule control
+		/// </summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public TimeSpan LastVisibleTime
+		{
+			get
+			{
+				if (zj == ScheduleView.DayView)
+				{
+					return GetTimeAt(new System.Drawing.Point(ach, ClientRectangle.Bottom - 5));
+				}
+				return new TimeSpan(24, 0, 0);
+			}
+		}
+
+		private void b(DateTime date)
+		{
+			foreach (JNSAA item in acj)
+			{
+				if (item.a() == date)
+				{
+					Invalidate(item.rz);
+				}
+			}
+		}
+
+		internal JNSAA c(DateTime date)
+		{
+			foreach (JNSAA item in acj)
+			{
+				if (item.a() == date.Date)
+				{
+					return item;
+				}
+			}
+			return null;
+		}
+
+		internal JNSAA a(DateTime date, ScheduleAppointmentOwner owner)
+		{
+			foreach (JNSAA item in acj)
+			{
+				if (item.a() == date.Date && owner != null && !(item.a() == null) && item.a().Equals(owner))
+				{
+					return item;
+				}
+			}
+			return null;
+		}
+
+		/// <summary>
+		/// Invalidates every date from Start.Date while the date is &lt;= End, including End's time
+		/// part. Start Mon 09:00 with End Wed 00:00 repaints Mon, Tue and Wed. The do/while always
+		/// runs at least once.
+		/// </summary>
+		private void A()
+		{
+			if (ag())
+			{
+				Invalidate();
+				return;
+			}
+			if (abu.Start > DateTime.MinValue)
+			{
+				DateTime dateTime = abu.Start.Date;
+				do
+				{
+					b(dateTime);
+					dateTime = dateTime.AddDays(1.0);
+				}
+				while (dateTime <= abu.End);
+			}
+		}
+
+		/// <summary>
+		/// True once the point leaves a box twice DragSize, centred on acb. For example, acb.X 100
+		/// with a width of 4 gives 96 to 103.
+		/// </summary>
+		private bool d(int x, int y)
+		{
+			Size dragSize = SystemInformation.DragSize;
+			System.Drawing.Rectangle rectangle = new System.Drawing.Rectangle(acb.X - dragSize.Width, acb.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
+			if (!rectangle.Contains(x, y))
+			{
+				return true;
+			}
+			return false;
+		}
+
+		/// <summary>
+		/// Gets or sets the cursor that is displayed when the mouse pointer is over the command.
+		/// </summary>
+		[Localizable(true)]
+		[Browsable(false)]
+		[Description("The cursor that is displayed when the mouse pointer is over the command.")]
+		public override Cursor Cursor
+		{
+			get
+			{
+				if (abw != null)
+				{
+					return abw;
+				}
+				return base.Cursor;
+			}
+			set
+			{
+				base.Cursor = value;
+			}
+		}
+
+		internal void a(Cursor cursor)
+		{
+			abw = cursor;
+		}
+
+		protected override void OnMouseUp(MouseEventArgs e)
+		{
+			au();
+			agd = false;
+			foreach (JNSS item in aeo)
+			{
+				if (item.jz.Contains(e.X, e.Y))
+				{
+					item.a(e);
+					base.OnMouseUp(e);
+					return;
+				}
+			}
+			if (zj == ScheduleView.DayView)
+			{
+				foreach (JNSS item2 in aep)
+				{
+					if (item2.jz.Contains(e.X, e.Y))
+					{
+						d(item2.a());
+						d(item2.kg.Date);
+						item2.a(e);
+						base.OnMouseUp(e);
+						return;
+					}
+				}
+			}
+			if (D() != null)
+			{
+				D().m = false;
+			}
+			base.OnMouseUp(e);
+		}
+
+		internal DateTime B()
+		{
+			return abx;
+		}
+
+		internal void d(DateTime date)
+		{
+			abx = date;
+		}
+
+		internal ScheduleAppointment C()
+		{
+			return aby;
+		}
+
+		internal void d(ScheduleAppointment appointment)
+		{
+			if (aby != appointment)
+			{
+				if (D() != null)
+				{
+					D().b(EventArgs.Empty);
+				}
+				aby = appointment;
+			}
+		}
+
+		/// <summary>
+		/// An appointment can have several items. The item whose kg.Date equals abx is preferred.
+		/// Otherwise the last match is returned, or null when aby is null.
+		/// </summary>
+		internal JNSS D()
+		{
+			if (aby == null)
+			{
+				return null;
+			}
+			JNSS jNSS = null;
+			foreach (JNSS item in aeo)
+			{
+				if (item.a().Equals(aby))
+				{
+					jNSS = item;
+					if (item.kg.Date == abx)
+					{
+						return item;
+					}
+				}
+			}
+			if (zj == ScheduleView.DayView)
+			{
+				foreach (JNSS item2 in aep)
+				{
+					if (item2.a().Equals(aby))
+					{
+						jNSS = item2;
+						if (item2.kg.Date == abx)
+						{
+							return item2;
+						}
+					}
+				}
+			}
+			return jNSS;
+		}
+
+		protected override void OnMouseMove(MouseEventArgs e)
+		{
+			base.OnMouseMove(e);
+			if (e.Button == MouseButtons.Left && D() != null)
+			{
+				if (D().m)
+				{
+					D().b(e);
+					return;
+				}
+			}
+			else
+			{
+				foreach (JNSS item in aeo)
+				{
+					if (item.jz.Contains(e.X, e.Y))
+					{
+						d(item.a());
+						d(item.kg.Date);
+						item.b(e);
+						return;
+					}
+				}
+			}
+			if (zj == ScheduleView.DayView)
+			{
+				foreach (JNSS item2 in aep)
+				{
+					if (item2.jz.Contains(e.X, e.Y))
+					{
+						d(item2.a());
+						d(item2.kg.Date);
+						item2.b(e);
+						return;
+					}
+				}
+			}
+			d((ScheduleAppointment)null);
+			d(DateTime.MinValue);
+			if (abd)
+			{
+				return;
+			}
+			System.Drawing.Point point = new System.Drawing.Point(e.X, e.Y);
+			if (e.Button == MouseButtons.Left && acb != System.Drawing.Point.Empty && acu && aez.Count == 0)
+			{
+				System.Drawing.Point position = Cursor.Position;
+				if (d(position.X, position.Y))
+				{
+					acu = true;
+					bool allowDrop = AllowDrop;
+					JNSAD.a(this, true);
+					acc = System.Drawing.Point.Empty;
+					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
+					// restored after it.
+					DoDragDrop(DayColumns, DragDropEffects.Scroll | DragDropEffects.Copy | DragDropEffects.Move);
+					if (agk != -1)
+					{
+						// DayColumns comes from integer division, so the result is truncated. For
+						// example, (500 - (54 - 4)) / 90 gives 5.
+						DayColumns = (i() - (ach - 4)) / agk;
+					}
+					JNSAD.a(this, allowDrop);
+					Invalidate(true);
+					acu = false;
+					acb = System.Drawing.Point.Empty;
+				}
+			}
+			else
+			{
+				if (acv && acj.Count > 1 && zj == ScheduleView.DayView && aez.Count == 0)
+				{
+					System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
+					if (GetAppointmentAt(e.X, e.Y) == null)
+					{
+						foreach (JNSAA item3 in acj)
+						{
+							// The splitter hot zone is the 5 px strip to the left of each column,
+							// from zo down for the column's height.
+							empty = new System.Drawing.Rectangle(item3.rz.X - 5, zo, 5, item3.rz.Height);
+							if (empty.Contains(e.X, e.Y))
+							{
+								acu = true;
+								a(Cursors.VSplit);
+								return;
+							}
+						}
+					}
+				}
+				acu = false;
+				a((Cursor)null);
+				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
+				{
+					JNSAJ header = this.e(point.X, point.Y);
+					a(header);
+				}
+				if (e.Button == MouseButtons.Left && ace && aca > DateTime.MinValue && !acd)
+				{
+					if (!agf && agd)
+					{
+						DateTime dateTime = DateTime.MinValue;
+						if (zj == ScheduleView.DayView)
+						{
+							this.e(point);
+							if (acf == null || !acf.Bounds.Contains(e.X, e.Y))
+							{
+								DateTime dateTime2 = a(point);
+								if (dateTime2 > DateTime.MinValue)
+								{
+									dateTime = dateTime2;
+								}
+								else
+								{
+									return;
+								}
+							}
+						}
+						else
+						{
+							JNSAA jNSAA = b(point);
+							if (jNSAA == null || !jNSAA.b())
+							{
+								return;
+							}
+							DateTime date = jNSAA.a().Date;
+							if (date.Equals(DateTime.MinValue))
+							{
+								return;
+							}
+							dateTime = date;
+						}
+						if (dateTime != DateTime.MinValue)
+						{
+							// Dragging before the anchor selects from the mouse position to the
+							// anchor plus one slot or day, and dragging after it selects from the
+							// anchor to the mouse position plus one. A() runs before and after so
+							// that both the old and the new ranges are repainted.
+							if (dateTime < aca)
+							{
+								if (dateTime != abu.Start)
+								{
+									A();
+									DateTime rangeEnd = ((zj != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(yy));
+									a(dateTime, rangeEnd);
+									A();
+								}
+							}
+							else if (dateTime != abu.Start || dateTime != abu.End)
+							{
+								A();
+								DateTime rangeStart = aca;
+								DateTime rangeEnd = ((zj != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(yy));
+								a(rangeStart, rangeEnd);
+								A();
+							}
+						}
+					}
+				}
+			}
+		}
+
+		protected override void OnMouseLeave(EventArgs e)
+		{
+			System.Drawing.Point point = Cursor.Position;
+			point = PointToClient(point);
+			// base.OnMouseLeave and the hover reset run only when the cursor has really left the
+			// client area. The header hover is cleared in every case.
+			if (!ClientRectangle.Contains(point))
+			{
+				base.OnMouseLeave(e);
+				d((ScheduleAppointment)null);
+				d(DateTime.MinValue);
+				a((Cursor)null);
+			}
+			a((JNSAJ)null);
+		}
+
+		/// <summary>
+		/// Does nothing until the handle exists and the client area has a non-zero size. Outside
+		/// day view, each call moves g by exactly one step whatever the size of delta: a negative
+		/// delta calls g(acm + 1), a positive one calls g(acm - 1).
+		/// </summary>
+		private void a(int delta)
+		{
+			if (!Created || ClientRectangle.Width <= 0 || ClientRectangle.Height <= 0)
+			{
+				return;
+			}
+			base.a(delta);
+			if (!agv)
+			{
+				if (zj == ScheduleView.DayView)
+				{
+					return;
+				}
+				if (delta < 0)
+				{
+					if (h())
+					{
+						g(acm + 1);
+					}
+				}
+				else if (delta > 0 && h())
+				{
+					g(acm - 1);
+				}
+			}
+			else if (agw != null)
+			{
+				((ScrollableBase)agw).a(delta);
+			}
+		}
+
+		protected override void WndProc(ref Message msg)
+		{
+			if (msg.Msg == 522)
+			{
+				// The signed high word of WParam is divided by 120 with integer division, so 240
+				// gives 2, -120 gives -1, and anything below 120 gives 0. This message is never
+				// passed on to base.WndProc.
+				int delta = (short)(msg.WParam.ToInt64() >> 16) / 120;
+				a(delta);
+			}
+			else
+			{
+				base.WndProc(ref msg);
+			}
+		}
+
+		private void a(System.Drawing.Rectangle bounds, bool activate)
+		{
+			agy = true;
+			agw.a(CurrentOwner);
+			// When the list would be taller than Height minus afu.Height, it is cut to whole rows
+			// of aar and then gets 2 * gv added. For example, 300 - 40 = 260, 260 - 260 % 18 =
+			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for agw.b.
+			if (bounds.Height > Height - afu.Height)
+			{
+				bounds.Height = Height - afu.Height;
+				bounds.Height -= bounds.Height % aar;
+				bounds.Height += gv * 2;
+				((ScrollableBase)agw).a(true);
+				int num = bounds.Height / aar;
+				agw.b(0, yz.Count - 1, num, 0);
+			}
+			else
+			{
+				((ScrollableBase)agw).a(false);
+			}
+			agw.Drop(bounds, this, yz, aar);
+			JNSAD.b(agw, activate);
+		}
+
+		/// <summary>
+		/// Accepts any changes made to the currently selected appointment.
+		/// </summary>
+		public void EndEdit()
+		{
+			if (y() != null)
+			{
+				z();
+			}
+		}
+
+		/// <summary>
+		/// Stops editing the currently selected appointment.
+		/// </summary>
+		public void EndEdit(bool cancel)
+		{
+			if (y() != null)
+			{
+				b(y().sf);
+			}
+		}
+
+		/// <summary>
+		/// Starts editing the specified appointment.
+		/// </summary>
+		public void StartEdit(ScheduleAppointment appointment)
+		{
+			// If no item exists after EnsureVisible, the current view's layout is rebuilt and the
+			// lookup is repeated.
+			if (act && zb.Contains(appointment))
+			{
+				z();
+				abt = appointment;
+				abt.Selected = true;
+				EnsureVisible(appointment);
+				JNSS jNSS = a(appointment);
+				if (jNSS == null)
+				{
+					if (zj == ScheduleView.DayView)
+					{
+						o();
+					}
+					else if (zj == ScheduleView.WeekView)
+					{
+						q();
+					}
+					else if (zj == ScheduleView.MonthView)
+					{
+						s();
+					}
+					jNSS = a(appointment);
+				}
+				if (jNSS != null)
+				{
+					a(jNSS, abt.Text);
+				}
+			}
+		}
+	}
+}

@@ -1,0 +1,716 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Diagnostics.CodeAnalysis;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using Janus.Windows.Schedule.Design;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+
+namespace Janus.Windows.Schedule
+{
+    /// <summary>
+    /// Defines the Schedule Control
+    /// </summary>
+    public partial class Schedule : ScrollableBase,
+        ISupportInitialize,
+        IJanusControl
+    {
+        /// <summary>
+        /// Writes the values of the editing appointment back to its bound list item
+        /// </summary>
+        private void AddEditingAppointment(ScheduleAppointment appointment)
+        {
+            if (!abd)
+            {
+                if (adk != null)
+                {
+                    // An occurrence isn't stored in the DataBinding: cancel the edit
+                    if (appointment.RecurrenceState == RecurrenceState.Occurrence)
+                    {
+                        // The edit is cancelled before acw is touched, so this return leaves acw
+                        // as it was.
+                        appointment.e();
+                        return;
+                    }
+
+
+                    // acw gates UpdateBindingItem in both change handlers. Clearing it stops the
+                    // change notifications raised by the writes below from reading the item back
+                    // into this appointment. It is set again at the end.
+                    acw = false;
+
+                    object view;
+
+                    // Use the bound item of the appointment when it is known
+                    if (appointment.ajq != null)
+                        view = appointment.ajq;
+                    else
+                        view = adk.List[appointment.f];
+
+                    // BeginEdit and EndEdit are called under the same condition, so an edit opened
+                    // here is always closed here.
+                    if (!appointment.b() && view is IEditableObject)
+                        ((IEditableObject)(view)).BeginEdit();
+
+                    if (adt != null)
+                        adt.SetValue(view, appointment.StartTime);
+
+                    if (adu != null)
+                        adu.SetValue(view, appointment.EndTime);
+
+                    // Start and end are written whenever their descriptors exist, while text,
+                    // description and owner are written only to writable properties.
+                    if (adv != null && !adv.IsReadOnly)
+                        adv.SetValue(view, appointment.Text);
+
+                    if (adw != null && !adw.IsReadOnly)
+                        adw.SetValue(view, appointment.Description);
+
+                    if (ads != null && !ads.IsReadOnly)
+                    {
+                        // A null owner isn't written, so the item keeps its previous owner value.
+                        object obj = appointment.Owner;
+                        if (obj != null)
+                            ads.SetValue(view, obj);
+                    }
+
+                    if (!appointment.b() && view is IEditableObject)
+                        ((IEditableObject)(view)).EndEdit();
+
+                    //Check for Filter
+                    if (FilterConditionApplied != null)
+                    {
+                        // The appointment is given this control as its Schedule before the filter
+                        // is evaluated.
+                        if (appointment.Schedule == null)
+                            appointment.ajb = this;
+
+                        // An appointment that fails the filter is taken out of zb, and one that
+                        // passes is put into zb when it is absent.
+                        bool IsEvalAfterFilter = FilterConditionApplied.a(appointment);
+
+                        if (!IsEvalAfterFilter)
+                        {
+                            if (zb.Contains(appointment))
+                            {
+                                // ajs is raised only while zb.a runs, and ajb is assigned again
+                                // afterwards.
+                                appointment.ajs = true;
+                                zb.a(appointment);
+
+                                appointment.ajb = this;
+                                appointment.ajs = false;
+                            }
+                        }
+                        else
+                        {
+                            if (!zb.Contains(appointment))
+                            {
+                                zb.d(appointment);
+                                appointment.ajb = null;
+                            }
+                        }
+                    }
+
+                    // Calls End Edit
+                    if (!appointment.b())
+                        adk.EndCurrentEdit();
+                }
+
+                // This runs even when adk is null, so acw is always true once this branch ends.
+                acw = true;
+            }
+        }
+        /// <summary>
+        /// Returns the ScheduleAppointment correspondent to the specified <param name="listPosition" />
+        /// </summary>
+        /// <param name="listPosition">the listPosition correspondent to the appointment to return</param>
+        /// <returns></returns>
+        private ScheduleAppointment GetItemAtPosition(int listPosition)
+        {
+            // This is a linear search by list position. The first match wins, and null means no
+            // appointment has that position.
+            foreach (ScheduleAppointment appointment in zc)
+                if (appointment.f == listPosition)
+                    return appointment;
+
+            return null;
+        }
+
+        /// <summary>
+        /// Updates an appointment from the DataSource attached at the specified <param name="listPosition" />
+        /// </summary>
+        /// <param name="listPosition">Specifies the DataSource position of the item to update</param>
+        private void UpdateBindingItem(int listPosition)
+        {
+            ScheduleAppointment updateAppointment = GetItemAtPosition(listPosition);
+
+            // Nothing is updated when no appointment has this list position or no start property
+            // is bound.
+            if (updateAppointment != null && adt != null)
+            {
+                object objStart;
+                object objEnd;
+                object objSubject;
+                object objDescription;
+
+                // The appointment's current values are the defaults. A field without a descriptor,
+                // or whose value is null or DBNull, keeps what the appointment already has. The
+                // owner is the exception: when ads is set, a null or DBNull value clears it.
+                object objOwner = updateAppointment.akc;
+
+                DateTime startTime = updateAppointment.akd;
+                DateTime endTime = updateAppointment.akb;
+                string subject = updateAppointment.ajm;
+                string description = updateAppointment.ajl;
+
+                objStart = adt.GetValue(adk.List[listPosition]);
+                // The start property must hold a DateTime, null or DBNull, because any other type
+                // fails the unboxing cast. The same holds for the end property.
+                if (objStart != null && objStart != DBNull.Value)
+                    startTime = (DateTime)objStart;
+
+                if (adu != null)
+                {
+                    objEnd = adu.GetValue(adk.List[listPosition]);
+                    if (objEnd != null && objEnd != DBNull.Value)
+                        endTime = (DateTime)objEnd;
+                }
+
+                if (adv != null)
+                {
+                    objSubject = adv.GetValue(adk.List[listPosition]);
+                    if (objSubject != null && objSubject != DBNull.Value)
+                        subject = (string)objSubject;
+                }
+
+                if (adw != null)
+                {
+                    objDescription = adw.GetValue(adk.List[listPosition]);
+                    if (objDescription != null && objDescription != DBNull.Value)
+                        description = (string)objDescription;
+                }
+
+                if (ads != null)
+                {
+                    objOwner = ads.GetValue(adk.List[listPosition]);
+                    if (objOwner == DBNull.Value)
+                        objOwner = null;
+                }
+
+                if (ady != null)
+                {
+                    object property = ady.GetValue(adk.List[listPosition]);
+                    // Only a non-empty string is applied. An empty string, null or another type
+                    // leaves the appointment's value as it is.
+                    if (property != null && property.GetType() == typeof(string))
+                    {
+                        string setTings = (string)property;
+                        if (setTings.Length > 0)
+                        {
+                            // A settings string that can't be applied is ignored, and the
+                            // appointment keeps its previous settings.
+                            try
+                            {
+                                updateAppointment.SettingsInfo = (string)property;
+                            }
+                            catch { }
+                        }
+                    }
+                }
+
+                if (adx != null)
+                {
+                    object property = adx.GetValue(adk.List[listPosition]);
+                    if (property != null && property.GetType() == typeof(string))
+                    {
+                        string recurrenceSettings = (string)property;
+                        if (recurrenceSettings.Length > 0)
+                        {
+                            try
+                            {
+                                // Unlike the settings above, a recurrence string that fails to
+                                // apply clears the recurrence pattern.
+                                updateAppointment.RecurrencePatternInfo = (string)property;
+                            }
+                            catch
+                            {
+                                updateAppointment.RecurrencePattern = null;
+                            }
+                        }
+                    }
+                }
+
+                // All values are applied in one call after every field has been read.
+                updateAppointment.a(startTime, endTime, subject, objOwner, description);
+
+                if (FilterConditionApplied != null)
+                {
+                    if (updateAppointment.Schedule == null)
+                        updateAppointment.ajb = this;
+
+                    if (!FilterConditionApplied.a(updateAppointment))
+                    {
+                        if (zb.Contains(updateAppointment))
+                        {
+                            updateAppointment.ajs = true;
+                            zb.a(updateAppointment);
+
+                            updateAppointment.ajb = this;
+                            updateAppointment.ajs = false;
+                        }
+                    }
+                    else
+                    {
+                        if (!zb.Contains(updateAppointment))
+                        {
+                            zb.d(updateAppointment);
+                            updateAppointment.ajb = null;
+                        }
+                    }
+                }
+
+                zn = true;
+                afw = true;
+
+                Invalidate();
+            }
+
+        }
+
+        /// <summary>
+        /// Delete an appointment from the DataSource attached at the specified <param name="listPosition" />
+        /// </summary>
+        /// <param name="listPosition">Specifies the DataSource position of the item to update</param>
+        private void DeleteBindingItem(int listPosition)
+        {
+            ScheduleAppointment deleteAppointment = GetItemAtPosition(listPosition);
+            if (deleteAppointment != null)
+            {
+                zn = true;
+
+                // The appointment is removed from both zb and zc.
+                zb.a(deleteAppointment);
+                zc.a(deleteAppointment);
+                afw = true;
+
+                Invalidate();
+            }
+        }
+
+
+        #region IBindableComponent data binding operation methods
+
+        internal bool DoesListSupportChangeNotification()
+        {
+            // A null list, or any list that isn't an IBindingList, counts as not notifying.
+            if (J().List == null)
+                return false;
+
+            if (!(typeof(IBindingList).IsAssignableFrom(J().List.GetType())))
+            {
+                return false;
+            }
+
+            return ((IBindingList)J().List).SupportsChangeNotification;
+        }
+
+        /// <summary>
+        /// Manages the ItemChanged trigger from the dataSource object
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="ev"></param>
+        private void _ItemChanged(object sender, ItemChangedEventArgs ev)
+        {
+            // With a change-notifying list, a single-item change is left to _ListChanged, which
+            // handles ItemChanged itself. Handling it here as well would update the appointment
+            // twice.
+            if (ev.Index != -1)
+            {
+                if (DoesListSupportChangeNotification())
+                    return;
+
+                if (acw)
+                    UpdateBindingItem(ev.Index);
+            }
+            else
+            {
+                if (DoesListSupportChangeNotification())
+                {
+                    // With a notifying list, a rebuild happens here only when the list differs
+                    // from acy. A reset of the same list arrives through _ListChanged as Reset.
+                    if (J().List != acy)
+                    {
+                        zb.a();
+                        zc.a();
+                        aat = true;
+                        X();
+                        aat = false;
+                    }
+                }
+
+                else
+                {
+                    // Clear both collections
+                    zb.a();
+                    zc.a();
+
+                    // aat is raised only for the duration of X().
+                    aat = true;
+                    X();
+                    aat = false;
+                }
+            }
+        }
+
+        /// <summary>
+        /// Manages the ListChanged trigger from the dataSource object
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="ev"></param>
+        private void _ListChanged(object sender, ListChangedEventArgs ev)
+        {
+            // Other change types, such as property descriptor changes, are ignored.
+            switch (ev.ListChangedType)
+            {
+                case ListChangedType.ItemDeleted:
+                    // Deletions are ignored while acr is false.
+                    if (!acr)
+                        return;
+
+                    DeleteBindingItem(ev.NewIndex);
+                    break;
+
+                case ListChangedType.ItemAdded:
+                    if (acx)
+                    {
+                        object addedItem = adk.List[ev.NewIndex];
+                        // A DataRowView still marked IsNew is an uncommitted new row and is not
+                        // added yet.
+                        if (addedItem is DataRowView)
+                        {
+                            DataRowView drView = (DataRowView)addedItem;
+                            if (drView.IsNew)
+                                return;
+                        }
+
+                        b(ev.NewIndex);
+                    }
+                    break;
+
+                case ListChangedType.ItemChanged:
+                    if (acw)
+                        UpdateBindingItem(ev.NewIndex);
+                    break;
+
+                case ListChangedType.ItemMoved:
+                    // A move without an old index is handled as an add, including the acx check.
+                    if (ev.OldIndex < 0)
+                        goto case ListChangedType.ItemAdded;
+
+                    zc.a(ev.OldIndex, ev.NewIndex);
+                    break;
+
+                // Resets all
+                case ListChangedType.Reset:
+                    aat = true;
+                    X();
+                    aat = false;
+                    break;
+            }
+        }
+        #endregion
+
+        #region IBindableComponent Members
+
+        /// <summary>
+        /// Represent the data source that the Schedule is displaying data for
+        /// </summary>
+        [DefaultValue(null)]
+        [RefreshProperties(RefreshProperties.Repaint)]
+        [Description("Represent the data source that the Schedule is displaying data for")]
+        [TypeConverter("System.Windows.Forms.Design.DataSourceConverter, System.Design")]
+        [Category("Data")]
+        public object DataSource
+        {
+            get
+            {
+                return acz;
+            }
+            set
+            {
+                c(value == null);
+
+                if (value == null)
+                    acz = null;
+                SetDataConnection(value, ada, false);
+                OnDataSourceChanged(EventArgs.Empty);
+                // DataMember is reset to an empty string only after the connection is updated, so
+                // clearing the source also clears the member.
+                if (value == null)
+                    DataMember = "";
+            }
+        }
+
+        /// <summary>
+        /// Binds the Schedule to the specified data source and data member
+        /// </summary>
+        /// <param name="dataSource"></param>
+        /// <param name="dataMember"></param>
+        public void SetDataBinding(object dataSource, string dataMember)
+        {
+            // Because force is true, the connection is rewired even when the source and member are
+            // unchanged.
+            SetDataConnection(dataSource, new BindingMemberInfo(dataMember), true);
+        }
+
+        [DefaultValue("")]
+        [Description("The name of a list in a data source from which the control displays its data.")]
+        [Editor("System.Windows.Forms.Design.DataMemberListEditor, System.Design", typeof(UITypeEditor))]
+        [Category("Data")]
+        public string DataMember
+        {
+            get
+            {
+                return ada.BindingMember;
+            }
+            set
+            {
+                SetDataConnection(acz, new BindingMemberInfo(value), false);
+            }
+        }
+
+        // binding operation helper method
+        private void SetDataConnection(object newDataSource, BindingMemberInfo newBindingMemberInfo, bool force)
+        {
+            if (N())
+                c(newDataSource == null);
+
+            if (xx)
+            {
+                // we're currently suspended, so just update the fields and exit.
+                ada = newBindingMemberInfo;
+                acz = newDataSource;
+
+                return;
+            }
+
+            // Without adk nothing is wired yet, so the connection is always set up.
+            if (adk == null)
+                force = true;
+
+            // When N() is set, the passed source and member aren't stored, and binding goes
+            // through aea, which V() creates when it is missing. Without a BindingContext, a fresh
+            // one is used.
+            if (!N())
+            {
+                bool dataSourceChanged = acz != newDataSource;
+                bool dataMemberChanged = !ada.Equals(newBindingMemberInfo);
+
+                    // update the dataSource and bindingMemberInfo 
+                if (force || dataSourceChanged || dataMemberChanged)
+                {
+                    // unwire the current data source, if any.
+                    if (acz is IComponent)
+                        ((IComponent)acz).Disposed -= new EventHandler(DataSource_Disposed);
+
+                    acz = newDataSource;
+                    ada = newBindingMemberInfo;
+
+                        // setup the new dataSourceManager
+                    if (acz is IComponent)
+                        ((IComponent)acz).Disposed += new EventHandler(DataSource_Disposed);
+
+                    CurrencyManager newCurrencyManager = null;
+                    // Convert.DBNull is treated like null: no currency manager is created, and a
+                    // receives null. The source and member must resolve to a list, because for a
+                    // non-list object BindingContext returns a PropertyManager and the cast
+                    // throws.
+                    if (newDataSource != null && BindingContext != null && newDataSource != Convert.DBNull)
+                        newCurrencyManager = (CurrencyManager)BindingContext[newDataSource, newBindingMemberInfo.BindingMember];
+
+                    if (!ReferenceEquals(adb, newCurrencyManager))
+                        adb = newCurrencyManager;
+
+                    // wire a new one, if any...
+                    if (dataSourceChanged || dataMemberChanged || force)
+                        a(adb);
+                }
+            }
+            else
+            {
+                if (aea == null)
+                {
+                    force = true;
+                    V();
+                }
+                if (aea != null)
+                {
+                    if (BindingContext != null)
+                    {
+                        if (force)
+                            a((CurrencyManager)BindingContext[aea]);
+                    }
+                    else
+                    {
+                        BindingContext context = new BindingContext();
+                        a((CurrencyManager)context[aea]);
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Clears the binding when the data source is disposed
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="ev"></param>
+        private void DataSource_Disposed(object sender, EventArgs ev)
+        {
+            //If it's disposed we can't bind properly anymore
+            this.SetDataBinding(null, "");
+        }
+
+        // Determines if the given dataSource implements the specified field
+        private bool DoesFieldExistOnListOfLists(BindingMemberInfo fieldInfo)
+        {
+            if (adb == null)
+                return false;
+
+            PropertyDescriptorCollection pdc = adb.GetItemProperties();
+            int pdcCount = pdc.Count;
+            bool fieldExistsOnListOfLists = false;
+
+            for (int j = 0; j < pdcCount; j++)
+            {
+                // Checks if the descriptor exists on the list of lists
+                if (typeof(IList).IsAssignableFrom((pdc[j].PropertyType))
+                  && pdc[j].Name.Equals(fieldInfo.BindingField))
+                {
+                    fieldExistsOnListOfLists = true;
+                    break;
+                }
+            }
+            return fieldExistsOnListOfLists;
+        }
+
+        // Determines if the given dataSource implements the specified field
+        private bool DoesFieldExistOnListOfItems(BindingMemberInfo fieldInfo)
+        {
+            if (adb == null)
+                return false;
+
+            PropertyDescriptorCollection pdc = adb.GetItemProperties();
+            int pdcCount = pdc.Count;
+            bool fieldExistsOnListOfItems = false;
+
+            for (int j = 0; j < pdcCount; j++)
+            {
+                // Checks if the descriptor exists on the list of items
+                if (!(typeof(IList).IsAssignableFrom((pdc[j].PropertyType)))
+                  && string.Compare(pdc[j].Name, fieldInfo.BindingField, true) == 0)
+                {
+                    fieldExistsOnListOfItems = true;
+                    break;
+                }
+            }
+            return fieldExistsOnListOfItems;
+        }
+        #endregion
+
+        /// <summary>
+        /// Represent the CurrencyManager
+        /// </summary>
+        protected CurrencyManager CurrencyManager
+        {
+            get
+            {
+                return adb;
+            }
+        }
+
+        /// <summary>
+        /// Contains a Schedule Fields Collection
+        /// </summary>
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public ScheduleFieldCollection Fields
+        {
+            get
+            {
+                return adc;
+            }
+        }
+
+        #region ISerialize Members
+
+        /// <summary>
+        /// Each value is written only when it differs from its default, so a layout holds just the
+        /// changed settings. For example, BackgroundAlpha is stored only when it isn't 255.
+        /// </summary>
+        private void ReadFormatStyles(JanusLayoutWriter data)
+        {
+            if (ShouldSerializeAllDayAreaBackgroundStyle()) data.AddValue("AllDayAreaBackgroundStyle", yr);
+            if (ShouldSerializeAlternatingHourBackgroundStyle()) data.AddValue("AlternatingHourBackgroundStyle", ym);
+            if (ShouldSerializeAlternatingMonthDaysFormatStyle()) data.AddValue("AlternatingMonthDaysFormatStyle", yl);
+            if (ShouldSerializeAlternatingWorkingHourBackgroundStyle()) data.AddValue("AlternatingWorkingHourBackgroundStyle", yu);
+            if (ShouldSerializeAppointmentOutLineColor()) data.AddValue("AppointmentOutLineColor", aex);
+            if (ShouldSerializeAppointmentsFormatStyle()) data.AddValue("AppointmentsFormatStyle", ys);
+            if (ShouldSerializeBackColor()) data.AddValue("BackColor", this.BackColor);
+            if (ShouldSerializeBlendColor()) data.AddValue("BlendColor", yg);
+            if (ShouldSerializeDayFont()) data.AddValue("DayFont", aak);
+            if (ShouldSerializeFlatBorderColor()) data.AddValue("FlatBorderColor", this.FlatBorderColor);
+            if (ShouldSerializeGridLineColor()) data.AddValue("GridLineColor", aav);
+            if (ShouldSerializeHeadersFormatStyle()) data.AddValue("HeadersFormatStyle", yq);
+            if (ShouldSerializeHourBackgroundStyle()) data.AddValue("HourBackgroundStyle", yi);
+            if (ShouldSerializeMonthDaysFormatStyle()) data.AddValue("MonthDaysFormatStyle", yk);
+            if (ShouldSerializeMonthFont()) data.AddValue("MonthFont", aaf);
+            if (ShouldSerializeScrollBarStyle()) data.AddValue("ScrollBarStyle", this.ScrollBarStyle);
+            if (ShouldSerializeSelectedFormatStyle()) data.AddValue("SelectedFormatStyle", yn);
+            if (ShouldSerializeSelectedInactiveFormatStyle()) data.AddValue("SelectedInactiveFormatStyle", yo);
+            if (ShouldSerializeTimeNavigatorFormatStyle()) data.AddValue("TimeNavigatorFormatStyle", yp);
+            if (ShouldSerializeWeekDaysBackgroundStyle()) data.AddValue("WeekDaysBackgroundStyle", yj);
+            if (ShouldSerializeWeekFont()) data.AddValue("WeekFont", aaj);
+            if (ShouldSerializeWorkingHourBackgroundStyle()) data.AddValue("WorkingHourBackgroundStyle", yt);
+            if (this.VisualStyle != VisualStyle.Standard) data.AddValue("VisualStyle", this.VisualStyle);
+            if (VisualStyleAreas.a()) data.AddValue("VisualStyleAreas", VisualStyleAreas);
+            if (zy != 255) data.AddValue("BackgroundAlpha", zy);
+            if (zv != AlphaMode.Opaque) data.AddValue("BackgroundAlphaMode", zv);
+            if (zw != default(AlphaMode)) data.AddValue("BackColorBlendAlpha", zw);
+            if (zx != default(AlphaMode)) data.AddValue("BlendColorAlpha", zx);
+            if (this.BackgroundImage != null) data.AddValue("BackgroundImage", this.BackgroundImage);
+            if (aab != default(ImageDrawMode)) data.AddValue("BackgroundImageDrawMode", aab);
+            if (this.BorderStyle != BorderStyle.SunkenLight3D) data.AddValue("BorderStyle", this.BorderStyle);
+            if (afj != ClockStyle.Enhanced) data.AddValue("ClockStyle", afj);
+            if (yf != 0f) data.AddValue("FlatBorderAlpha", yf);
+            if (afl != Appearance.Light3D) data.AddValue("Appearance", afl);
+            if (!agm) data.AddValue("AutoNavigate", agm);
+            if (!aam) data.AddValue("ColorDate", aam);
+            if (this.ThemedAreas != ThemedArea.All) data.AddValue("ThemedAreas", this.ThemedAreas);
+            if (this.View != default(ScheduleView)) data.AddValue("View", this.View);
+            if (ShouldSerializeWatermarkImage()) data.AddValue("WatermarkImage", aaa);
+            // Font is saved only when it differs from Control.DefaultFont.
+            if (!Font.Equals(Control.DefaultFont))
+                data.AddValue("Font", this.Font);
+        }
+        /// <summary>
+        /// Reset comes before DeserializeObject because a layout holds only values that differ from
+        /// their defaults (see ReadFormatStyles). A property missing from the layout must fall back
+        /// to its default rather than keep its current value.
+        /// </summary>
+        private void GetFormatStyle(JanusLayoutReader data, string name, ScheduleFormatStyle formatStyle)
+        {
+            formatStyle.Reset();
+            data.DeserializeObject(name, formatStyle);
+        }
+
+        #endregion
+
+    }
+}

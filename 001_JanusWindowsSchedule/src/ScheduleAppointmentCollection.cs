@@ -1,0 +1,1099 @@
+using System;
+using System.Collections;
+
+namespace Janus.Windows.Schedule
+{
+	
+	public class ScheduleAppointmentCollection : IList, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport
+	{
+		private ArrayList items;
+		internal ArrayList sortedItems;
+		private JNSR sortComparer;
+		private TimeSpan defaultDuration;
+		private Schedule schedule;
+	internal bool notifySchedule;
+	string Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Identifier
+	{get{return null;}}
+		bool Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.IsCollection
+		{
+			get
+			{
+				return true;
+			}
+		}
+		void Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Deserialize(Janus.Windows.Common.Layouts.JanusLayoutReader info)
+		{
+			// Both lists are replaced rather than cleared, so appointments already held are
+			// dropped without Detach and keep their own references to this collection.
+			items = new ArrayList();
+			sortedItems = new ArrayList();
+			int i = 0;
+			// Keys are read as ScheduleAppointment0, ScheduleAppointment1 and so on, and reading
+			// stops at the first missing number. Any appointments after a gap in the numbering are
+			// never restored.
+			Janus.Windows.Common.Layouts.PropertyValue apropertyvalue = info[ "ScheduleAppointment" + i];
+			while (apropertyvalue != null)
+			{
+				ScheduleAppointment scheduleappointment = new ScheduleAppointment();
+				scheduleappointment.ajk = this;
+				// f is set from items.Count before the Add, so it equals the appointment's
+				// position in items.
+				scheduleappointment.f = items.Count;
+				items.Add(scheduleappointment);
+				i++;
+				schedule.a(this, scheduleappointment, EditType.Add);
+				apropertyvalue.DeserializeObject(scheduleappointment);
+				schedule.a(scheduleappointment, apropertyvalue.GetLayoutReader());
+				// The binary search runs over the entries sorted so far, so each restored
+				// appointment goes straight to its sorted place and the list never needs a full
+				// sort.
+				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, sortComparer, 0), scheduleappointment);
+				apropertyvalue = info[ "ScheduleAppointment" + i];
+				AppointmentEventArgs appointmenteventargs = new AppointmentEventArgs(scheduleappointment);
+				schedule.a(appointmenteventargs);
+			}
+		}
+		int IList.IndexOf(object obj)
+		{
+			return items.IndexOf(obj);
+		}
+		bool IList.IsFixedSize
+		{
+			get
+			{
+				return items.IsFixedSize;
+			}
+		}
+		/// <summary>
+		/// The collection cannot be changed by assignment through IList. Additions go through Add
+		/// or Insert.
+		/// </summary>
+		object IList.this[int index]
+		{
+			get
+			{
+				return items[index];
+			}
+			set
+			{
+				throw new InvalidOperationException();
+			}
+		}
+		/// <summary>
+		/// Removal through IList takes the appointment out of items only. sortedItems and the
+		/// schedule are left untouched.
+		/// </summary>
+		void IList.Remove(object obj)
+		{
+			if (items.Contains(obj))
+			{
+				items.Remove(obj);
+			}
+		}
+		void IList.Insert(int index, object obj)
+		{
+			if (obj == null)
+			{
+				throw new ArgumentNullException();
+			}
+			// Only the exact ScheduleAppointment type is accepted. A derived type throws
+			// InvalidCastException here, while IList.Add accepts it.
+			if (obj.GetType() != typeof(ScheduleAppointment))
+			{
+				throw new InvalidCastException();
+			}
+			this.Insert(index, (ScheduleAppointment)obj);
+		}
+		void Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Serialize(Janus.Windows.Common.Layouts.JanusLayoutWriter info)
+		{
+			int i = 0;
+			// The counter rises only for entries that are written, so the saved keys run without
+			// gaps even when Exception entries are skipped. Deserialize relies on that.
+			foreach (ScheduleAppointment scheduleappointment in items)
+			{
+				if (scheduleappointment.aix != RecurrenceState.Exception)
+				{
+					info.AddValue("ScheduleAppointment" + i, scheduleappointment);
+					i++;
+				}
+			}
+		}
+		internal void Detach(ScheduleAppointment scheduleappointment)
+		{
+			if (items.Contains(scheduleappointment))
+			{
+				int i = scheduleappointment.g;
+				if (!notifySchedule)
+				{
+					i = scheduleappointment.f;
+				}
+				// Entries after the removed one move one place to the front, so their stored index
+				// is lowered to keep matching their position in items. Which field is used depends
+				// on notifySchedule.
+				for (int j = i + 1; j < items.Count; j++)
+				{
+					if (notifySchedule)
+					{
+						((ScheduleAppointment)items[j]).g--;
+					}
+					else
+					{
+						((ScheduleAppointment)items[j]).f--;
+					}
+				}
+				scheduleappointment.ajk = null;
+				scheduleappointment.ajb = null;
+				items.Remove(scheduleappointment);
+				sortedItems.Remove(scheduleappointment);
+				if (notifySchedule)
+				{
+					scheduleappointment.g = -1;
+				}
+				else
+				{
+					scheduleappointment.f = -1;
+				}
+			}
+		}
+		internal void DetachAll()
+		{
+			// i-- and i++ cancel out, so i stays 0 and every pass takes the first entry. The loop
+			// ends only because each pass removes that entry.
+			for (int i = 0; i < items.Count; i--, i++)
+			{
+				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
+				scheduleappointment.ajk = null;
+				scheduleappointment.ajb = null;
+				if (notifySchedule)
+				{
+					scheduleappointment.g = -1;
+				}
+				else
+				{
+					scheduleappointment.f = -1;
+				}
+				items.Remove(scheduleappointment);
+			}
+			sortedItems.Clear();
+		}
+		/// <summary>
+		/// The search walks entries in their entry order and ignores case, in the same way as the
+		/// string indexer.
+		/// </summary>
+		public bool Contains(string key)
+		{
+			foreach (ScheduleAppointment scheduleappointment in this)
+			{
+				if (string.Compare(scheduleappointment.Key, key, true) == 0)
+				{
+					return true;
+				}
+			}
+			return false;
+		}
+		public bool Contains(ScheduleAppointment appointment)
+		{
+			return items.Contains(appointment);
+		}
+		bool IList.Contains(object obj)
+		{
+			return items.Contains(obj);
+		}
+		public void Remove(ScheduleAppointment appointment)
+		{
+			// With notifySchedule off, the appointment is removed without asking the schedule and
+			// without checking membership first.
+			if (!notifySchedule || (schedule.z(appointment) && items.Contains(appointment)))
+			{
+				int i = appointment.g;
+				if (!notifySchedule)
+				{
+					i = appointment.f;
+				}
+				// Entries after the removed one have their stored position lowered by one before
+				// the removal, so the values still match items afterwards.
+				for (int j = i + 1; j < items.Count; j++)
+				{
+					if (notifySchedule)
+					{
+						((ScheduleAppointment)items[j]).g--;
+					}
+					else
+					{
+						((ScheduleAppointment)items[j]).f--;
+					}
+				}
+				items.Remove(appointment);
+				sortedItems.Remove(appointment);
+				appointment.ajk = null;
+				appointment.ajb = null;
+				if (notifySchedule)
+				{
+					appointment.g = -1;
+				}
+				this.InvalidateSchedule();
+				this.NotifyEdit(appointment, EditType.Remove);
+				if (notifySchedule)
+				{
+					schedule.v(appointment);
+				}
+			}
+		}
+		/// <summary>
+		/// RemoveAt throws for an index outside items and then goes through the same checks as
+		/// Remove.
+		/// </summary>
+		public void RemoveAt(int index)
+		{
+			ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[index];
+			this.Remove(scheduleappointment);
+		}
+		public TimeSpan DefaultDuration
+		{
+			set
+			{
+				defaultDuration = value;
+			}
+			get
+			{
+				return defaultDuration;
+			}
+		}
+		public Schedule Schedule
+		{
+			get
+			{
+				return schedule;
+			}
+		}
+		public int Count
+		{
+			get
+			{
+				return items.Count;
+			}
+		}
+		public void Insert(int index, ScheduleAppointment appointment)
+		{
+			if (schedule.w(appointment))
+			{
+				appointment.ajk = this;
+				int j;
+				// Existing entries from index onward move back one place, so their stored index is
+				// raised before the insertion.
+				for (j = index; j < items.Count; j++)
+				{
+					if (notifySchedule)
+					{
+						((ScheduleAppointment)items[j]).g++;
+					}
+					else
+					{
+						((ScheduleAppointment)items[j]).f++;
+					}
+				}
+				// A zero duration is replaced by DefaultDuration before the appointment is placed
+				// in sortedItems, so its sorted position uses the final length.
+				if (appointment.Duration == TimeSpan.Zero)
+				{
+					appointment.Duration = defaultDuration;
+				}
+				items.Insert(index, appointment);
+				if (notifySchedule)
+				{
+					appointment.g = index;
+				}
+				else
+				{
+					appointment.f = index;
+				}
+				schedule.u(appointment);
+				JNSR jnsr = new JNSR();
+				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, jnsr, 0), appointment);
+			}
+		}
+		internal void InsertInternal(int i, ScheduleAppointment scheduleappointment)
+		{
+			scheduleappointment.ajk = this;
+			int j;
+			for (j = i; j < items.Count; j++)
+			{
+				if (notifySchedule)
+				{
+					((ScheduleAppointment)items[j]).g++;
+				}
+				else
+				{
+					((ScheduleAppointment)items[j]).f++;
+				}
+			}
+			items.Insert(i, scheduleappointment);
+			if (notifySchedule)
+			{
+				scheduleappointment.g = i;
+			}
+			else
+			{
+				scheduleappointment.f = i;
+			}
+			JNSR jnsr = new JNSR();
+			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+		}
+		/// <summary>
+		/// Move reorders items only. Stored indexes and sortedItems are not updated.
+		/// </summary>
+		internal void Move(int i, int j)
+		{
+			ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
+			items.RemoveAt(i);
+			items.Insert(j, scheduleappointment);
+		}
+		public object SyncRoot
+		{
+			get
+			{
+				return items.SyncRoot;
+			}
+		}
+		public void CopyTo(Array array, int index)
+		{
+			items.CopyTo(array, index);
+		}
+		public IEnumerator GetEnumerator()
+		{
+			return items.GetEnumerator();
+		}
+		public bool IsReadOnly
+		{
+			get
+			{
+				return items.IsReadOnly;
+			}
+		}
+		public bool IsSynchronized
+		{
+			get
+			{
+				return items.IsSynchronized;
+			}
+		}
+		internal ArrayList GetAppointments(DateRange daterange, bool flag)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			ScheduleAppointmentOwner scheduleappointmentowner = null;
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring)
+				{
+					// A non-recurring appointment counts if it starts on or before the range's
+					// last day and ends after the range start. A zero-length appointment that ends
+					// exactly at the start also counts.
+					if (scheduleappointment.StartTime.Date <= daterange.End && ((scheduleappointment.EndTime > daterange.Start || (scheduleappointment.EndTime == daterange.Start && scheduleappointment.Duration == TimeSpan.Zero))))
+					{
+						if (schedule.aad)
+						{
+							scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+							if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
+							{
+								arraylist.Add(scheduleappointment);
+							}
+						}
+						else
+						{
+							arraylist.Add(scheduleappointment);
+						}
+					}
+				}
+			}
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				RecurrencePattern recurrencepattern = scheduleappointment2.RecurrencePattern;
+				// Occurrences are generated for a range one day longer than asked for, then
+				// filtered back against the original bounds below.
+				ScheduleAppointment[] ascheduleappointment = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+				if (ascheduleappointment != null)
+				{
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
+						{
+							if (schedule.aad)
+							{
+								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.j(scheduleappointment3))
+								{
+									arraylist.Add(scheduleappointment3);
+								}
+							}
+							else if (schedule != null && this.Schedule.j(scheduleappointment3))
+							{
+								arraylist.Add(scheduleappointment3);
+							}
+						}
+					}
+				}
+			}
+			// flag selects the JNST comparer; otherwise JNSR is used.
+			if (flag)
+			{
+				JNST jnst = new JNST();
+				arraylist.Sort(jnst);
+			}
+			else
+			{
+				JNSR jnsr = new JNSR();
+				arraylist.Sort(jnsr);
+			}
+			return arraylist;
+		}
+		internal ArrayList GetAppointments(DateRange daterange, bool flag, ScheduleAppointmentOwner scheduleappointmentowner)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring)
+				{
+					if (scheduleappointment.StartTime.Date <= daterange.End && ((scheduleappointment.EndTime > daterange.Start || (scheduleappointment.EndTime == daterange.Start && scheduleappointment.Duration == TimeSpan.Zero))))
+					{
+						// Owners match when they are the same reference or are equal by Equals. A
+						// null owner matches only a null owner value.
+						if ((scheduleappointment.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(scheduleappointment.Owner))))
+						{
+							arraylist.Add(scheduleappointment);
+						}
+					}
+				}
+			}
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				RecurrencePattern recurrencepattern = scheduleappointment2.RecurrencePattern;
+				ScheduleAppointment[] ascheduleappointment = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+				if (ascheduleappointment != null)
+				{
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if ((scheduleappointment3.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(scheduleappointment3.Owner))) && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.j(scheduleappointment3))
+						{
+							arraylist.Add(scheduleappointment3);
+						}
+					}
+				}
+			}
+			if (flag)
+			{
+				JNST jnst = new JNST();
+				arraylist.Sort(jnst);
+			}
+			else
+			{
+				JNSR jnsr = new JNSR();
+				arraylist.Sort(jnsr);
+			}
+			return arraylist;
+		}
+		/// <summary>
+		/// Walks sortedItems from the first of the two appointments it meets through to the second,
+		/// both included. If either one is missing, the list runs to the end. If both are missing,
+		/// it is empty.
+		/// </summary>
+		internal ArrayList GetAppointmentsBetween(ScheduleAppointment scheduleappointment, ScheduleAppointment scheduleappointment2)
+		{
+			ArrayList arraylist = new ArrayList();
+			if (scheduleappointment == scheduleappointment2)
+			{
+				arraylist.Add(scheduleappointment);
+				return arraylist;
+			}
+			int i = 0;
+			foreach (ScheduleAppointment scheduleappointment3 in sortedItems)
+			{
+				// The loop stops after the second boundary appointment has been added.
+				if (i >= 2)
+				{
+					break;
+				}
+				if (scheduleappointment == scheduleappointment3 || scheduleappointment2 == scheduleappointment3)
+				{
+					i++;
+				}
+				if (i > 0)
+				{
+					arraylist.Add(scheduleappointment3);
+				}
+			}
+			return arraylist;
+		}
+		internal ArrayList GetAppointmentsBetween(ScheduleAppointment scheduleappointment, ScheduleAppointment scheduleappointment2, object obj)
+		{
+			ArrayList arraylist = new ArrayList();
+			if (scheduleappointment == scheduleappointment2)
+			{
+				arraylist.Add(scheduleappointment);
+				return arraylist;
+			}
+			int i = 0;
+			foreach (ScheduleAppointment scheduleappointment3 in sortedItems)
+			{
+				if (i >= 2)
+				{
+					break;
+				}
+				if (scheduleappointment == scheduleappointment3 || scheduleappointment2 == scheduleappointment3)
+				{
+					i++;
+				}
+				if (i > 0)
+				{
+					// Only entries within the span whose owner equals obj are kept. The boundary
+					// appointments themselves are also filtered.
+					if ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj))))
+					{
+						arraylist.Add(scheduleappointment3);
+					}
+				}
+			}
+			return arraylist;
+		}
+		internal ArrayList GetAppointments(DateRange daterange, object obj)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			ScheduleAppointmentOwner scheduleappointmentowner = null;
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime <= daterange.End)
+				{
+					scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+					if (scheduleappointmentowner != null && scheduleappointmentowner.a(obj))
+					{
+						arraylist.Add(scheduleappointment);
+					}
+				}
+				// sortedItems is ordered by time, so once an entry starts after the range end the
+				// scan can stop early.
+				if (scheduleappointment.StartTime > daterange.End)
+				{
+					break;
+				}
+			}
+			bool flag = false;
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (ascheduleappointment != null)
+				{
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if (schedule.aad && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
+						{
+							scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+							if (scheduleappointmentowner != null && scheduleappointmentowner.a(obj))
+							{
+								flag = true;
+								if (schedule != null && this.Schedule.j(scheduleappointment3))
+								{
+									arraylist.Add(scheduleappointment3);
+								}
+							}
+						}
+					}
+				}
+			}
+			// The result is sorted only when a recurring occurrence matched the owner. Otherwise
+			// it keeps the order of sortedItems.
+			if (flag)
+			{
+				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
+				{
+					JNSR jnsr = new JNSR();
+					arraylist.Sort(jnsr);
+				}
+				else
+				{
+					JNST jnst = new JNST();
+					arraylist.Sort(jnst);
+				}
+			}
+			return arraylist;
+		}
+		internal ArrayList GetAppointments(DateRange daterange)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime <= daterange.End)
+				{
+					arraylist.Add(scheduleappointment);
+				}
+				if (scheduleappointment.StartTime > daterange.End)
+				{
+					break;
+				}
+			}
+			bool flag = false;
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (ascheduleappointment != null)
+				{
+					flag = true;
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.j(scheduleappointment3))
+						{
+							arraylist.Add(scheduleappointment3);
+						}
+					}
+				}
+			}
+			// flag is set as soon as any pattern returns occurrences, even if none of them falls
+			// inside the range.
+			if (flag)
+			{
+				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
+				{
+					JNSR jnsr = new JNSR();
+					arraylist.Sort(jnsr);
+				}
+				else
+				{
+					JNST jnst = new JNST();
+					arraylist.Sort(jnst);
+				}
+			}
+			return arraylist;
+		}
+		internal ArrayList GetAppointmentsByDate(DateRange daterange)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			ScheduleAppointmentOwner scheduleappointmentowner = null;
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime.Date <= daterange.End)
+				{
+					if (schedule.aad)
+					{
+						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+						if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
+						{
+							continue;
+						}
+						arraylist.Add(scheduleappointment);
+						continue;
+					}
+					arraylist.Add(scheduleappointment);
+				}
+				// The scan stops at the first entry whose end date falls past the range.
+				if (scheduleappointment.EndTime.Date > daterange.End)
+				{
+					break;
+				}
+			}
+			bool flag = false;
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				if (scheduleappointment2.RecurrencePattern != null)
+				{
+					ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+					if (ascheduleappointment != null)
+					{
+						foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+						{
+							// This test looks at the recurring master's times, not the
+							// occurrence's. When it fails, the occurrence is still added, with
+							// only the j check applied.
+							if (scheduleappointment2.EndTime >= daterange.Start && scheduleappointment2.StartTime.Date <= daterange.End && schedule.aad)
+							{
+								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
+								{
+									continue;
+								}
+								flag = true;
+								if (!this.Schedule.j(scheduleappointment3))
+								{
+									continue;
+								}
+								arraylist.Add(scheduleappointment3);
+								continue;
+							}
+							flag = true;
+							if (schedule != null && this.Schedule.j(scheduleappointment3))
+							{
+								arraylist.Add(scheduleappointment3);
+							}
+						}
+					}
+				}
+			}
+			if (flag)
+			{
+				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
+				{
+					JNSR jnsr = new JNSR();
+					arraylist.Sort(jnsr);
+				}
+				else
+				{
+					JNST jnst = new JNST();
+					arraylist.Sort(jnst);
+				}
+			}
+			return arraylist;
+		}
+		private void OnAppointmentChanged(object obj, AppointmentChangeEventArgs appointmentchangeeventargs)
+		{
+			// Only appointments already in sortedItems are moved. Removing the entry and
+			// reinserting it puts it back at the place its changed values require.
+			if (sortedItems.Contains(appointmentchangeeventargs.Appointment))
+			{
+				sortedItems.Remove(appointmentchangeeventargs.Appointment);
+				JNSR jnsr = new JNSR();
+				sortedItems.Insert(this.FindInsertIndex(appointmentchangeeventargs.Appointment, 0, sortedItems.Count - 1, jnsr, 0), appointmentchangeeventargs.Appointment);
+			}
+		}
+		internal ArrayList GetAppointmentsAt(DateTime datetime, object obj)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				// An appointment starting before or on the given time's date and ending at or
+				// after it counts, except when akb equals the time and EndTime differs from akd.
+				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == obj || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(obj)))) && !(scheduleappointment.akb == datetime && scheduleappointment.EndTime != scheduleappointment.akd))
+				{
+					arraylist.Add(scheduleappointment);
+				}
+			}
+			// Occurrences are generated for the whole calendar day that contains the given time.
+			DateRange daterange = new DateRange(datetime.Date, datetime.Date.AddDays(1D));
+			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
+			{
+				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (ascheduleappointment != null)
+				{
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.akb == datetime && scheduleappointment2.EndTime != scheduleappointment2.akd) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.akb == datetime && scheduleappointment3.EndTime != scheduleappointment3.akd) && schedule != null && schedule.j(scheduleappointment3))
+						{
+							arraylist.Add(scheduleappointment3);
+						}
+					}
+				}
+			}
+			JNSR jnsr = new JNSR();
+			arraylist.Sort(jnsr);
+			return arraylist;
+		}
+		internal ArrayList GetAppointmentsAt(DateTime datetime)
+		{
+			if (!schedule.Created)
+			{
+				schedule.CreateControl();
+			}
+			ArrayList arraylist = new ArrayList();
+			ScheduleAppointmentOwner scheduleappointmentowner = null;
+			foreach (ScheduleAppointment scheduleappointment in sortedItems)
+			{
+				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && !(scheduleappointment.akb == datetime && scheduleappointment.EndTime != scheduleappointment.akd))
+				{
+					if (schedule.aad)
+					{
+						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+						if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
+						{
+							arraylist.Add(scheduleappointment);
+						}
+					}
+					else
+					{
+						arraylist.Add(scheduleappointment);
+					}
+				}
+			}
+			DateRange daterange = new DateRange(datetime.Date, datetime.Date.AddDays(1D));
+			foreach (ScheduleAppointment scheduleappointment2 in this.Schedule.RecurrenceAppointments)
+			{
+				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (ascheduleappointment != null)
+				{
+					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					{
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.akb == datetime && scheduleappointment2.EndTime != scheduleappointment2.akd))
+						{
+							if (schedule.aad)
+							{
+								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.j(scheduleappointment3))
+								{
+									arraylist.Add(scheduleappointment3);
+								}
+							}
+							else if (schedule != null && schedule.j(scheduleappointment3))
+							{
+								arraylist.Add(scheduleappointment3);
+							}
+						}
+					}
+				}
+			}
+			JNSR jnsr = new JNSR();
+			arraylist.Sort(jnsr);
+			return arraylist;
+		}
+		internal void NotifyEdit(ScheduleAppointment scheduleappointment, EditType edittype)
+		{
+			schedule.a(this, scheduleappointment, edittype);
+		}
+		internal void RefreshSchedule()
+		{
+			schedule.m();
+		}
+		internal void NotifyAppointmentChanged(ScheduleAppointment scheduleappointment)
+		{
+			schedule.t(scheduleappointment);
+		}
+		public void Clear()
+		{
+			// As in DetachAll, i never moves from 0. The loop ends only when each Remove call
+			// really takes the first entry out of items.
+			for (int i = 0; i < items.Count; i--, i++)
+			{
+				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
+				this.Remove(scheduleappointment);
+			}
+			sortedItems.Clear();
+			this.InvalidateSchedule();
+			this.NotifyEdit((ScheduleAppointment)null, EditType.Clear);
+		}
+		/// <summary>
+		/// With notifySchedule off, an f value that is already set (zero or more) is kept rather
+		/// than replaced by the end position.
+		/// </summary>
+		internal void AddInternal(ScheduleAppointment scheduleappointment)
+		{
+			if (!notifySchedule || schedule.w(scheduleappointment))
+			{
+				scheduleappointment.ajk = this;
+				if (notifySchedule)
+				{
+					scheduleappointment.g = items.Count;
+				}
+				else if (scheduleappointment.f < 0)
+				{
+					scheduleappointment.f = items.Count;
+				}
+				JNSR jnsr = new JNSR();
+				items.Add(scheduleappointment);
+				if (notifySchedule)
+				{
+					schedule.u(scheduleappointment);
+				}
+				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+			}
+		}
+		/// <summary>
+		/// Like AddInternal, but without asking the schedule and without telling it afterwards.
+		/// </summary>
+		internal void AddWithoutValidation(ScheduleAppointment scheduleappointment)
+		{
+			scheduleappointment.ajk = this;
+			if (notifySchedule)
+			{
+				scheduleappointment.g = items.Count;
+			}
+			else if (scheduleappointment.f < 0)
+			{
+				scheduleappointment.f = items.Count;
+			}
+			items.Add(scheduleappointment);
+			JNSR jnsr = new JNSR();
+			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+		}
+		/// <summary>
+		/// Binary search on sortedItems between positions i and j inclusive. It returns the
+		/// position where the appointment belongs under the comparer. On an empty range it returns
+		/// i. On an equal element it returns that element's position, so the new entry goes before
+		/// it. Example: with starts 9:00, 10:00, 11:00 and a new 10:30, the middle (10:00) compares
+		/// lower, the search narrows to position 2, 11:00 compares higher, and the result is 2.
+		/// </summary>
+		private int FindInsertIndex(ScheduleAppointment scheduleappointment, int i, int j, JNSR jnsr, int k)
+		{
+			if (i > j)
+			{
+				return i;
+			}
+			// (j + i) / 2 cannot overflow here, because both bounds lie within an ArrayList's
+			// count.
+			k = (j + i) / 2;
+			ScheduleAppointment scheduleappointment2 = (ScheduleAppointment)sortedItems[k];
+			int l = jnsr.Compare(scheduleappointment2, scheduleappointment);
+			if (l == 0)
+			{
+				return k;
+			}
+			if (l > 0)
+			{
+				return this.FindInsertIndex(scheduleappointment, i, k - 1, jnsr, k);
+			}
+			return this.FindInsertIndex(scheduleappointment, k + 1, j, jnsr, k);
+		}
+		public void Add(DateTime appointmentStart)
+		{
+			ScheduleAppointment scheduleappointment = new ScheduleAppointment(appointmentStart);
+			this.Add(scheduleappointment);
+		}
+		public void Add(DateTime appointmentStart, DateTime appointmentEnd)
+		{
+			ScheduleAppointment scheduleappointment = new ScheduleAppointment(appointmentStart, appointmentEnd);
+			this.Add(scheduleappointment);
+		}
+		public void Add(DateTime appointmentStart, DateTime appointmentEnd, string text)
+		{
+			ScheduleAppointment scheduleappointment = new ScheduleAppointment(appointmentStart, appointmentEnd, text);
+			this.Add(scheduleappointment);
+		}
+		public void Add(DateTime appointmentStart, string text)
+		{
+			ScheduleAppointment scheduleappointment = new ScheduleAppointment(appointmentStart, text);
+			this.Add(scheduleappointment);
+		}
+		public void Add(ScheduleAppointment appointment)
+		{
+			// An appointment may belong to only one collection at a time. Adding it twice, here or
+			// elsewhere, throws before anything changes.
+			if (appointment.ajk != null)
+			{
+				string shrt = "";
+				if (appointment.ajk == this)
+				{
+					shrt = "Appointment is already in the same ScheduleAppointmentCollection.";
+				}
+				else
+				{
+					shrt = "Appointment is already in a ScheduleAppointmentCollection. Please remove that one before trying to add it to another collection.";
+				}
+				throw new InvalidOperationException(shrt);
+			}
+			if (!notifySchedule || schedule.w(appointment))
+			{
+				// When b() holds, the pending row edit is committed here on acceptance and
+				// cancelled in the else branch on rejection. In both cases the links to ajb and
+				// ajq are cleared.
+				if (appointment.b())
+				{
+					if (appointment.DataRow is System.ComponentModel.IEditableObject)
+					{
+						((System.ComponentModel.IEditableObject)appointment.DataRow).EndEdit();
+					}
+					appointment.ajb.acx = true;
+					appointment.a(false);
+					appointment.ajb = null;
+					appointment.ajq = null;
+				}
+				// DefaultDuration is applied only when the end time is also unset. An appointment
+				// given an end equal to its start keeps its zero length.
+				if (appointment.Duration == TimeSpan.Zero && appointment.EndTime == DateTime.MinValue)
+				{
+					appointment.Duration = defaultDuration;
+				}
+				appointment.ajk = this;
+				if (notifySchedule)
+				{
+					appointment.g = items.Count;
+				}
+				else
+				{
+					appointment.f = items.Count;
+				}
+				// items and sortedItems must always hold the same appointments. Every add, insert
+				// and remove changes both of them.
+				JNSR jnsr = new JNSR();
+				items.Add(appointment);
+				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, jnsr, 0), appointment);
+				this.InvalidateSchedule();
+				this.NotifyEdit(appointment, EditType.Add);
+				if (notifySchedule)
+				{
+					schedule.u(appointment);
+				}
+			}
+			else if (appointment.b())
+			{
+				if (appointment.DataRow is System.ComponentModel.IEditableObject)
+				{
+					((System.ComponentModel.IEditableObject)appointment.DataRow).CancelEdit();
+				}
+				appointment.ajb.acx = true;
+				appointment.a(false);
+				appointment.ajb = null;
+				appointment.ajq = null;
+			}
+		}
+		/// <summary>
+		/// zn is set before Invalidate so that the repaint sees it.
+		/// </summary>
+		internal void InvalidateSchedule()
+		{
+			schedule.zn = true;
+			schedule.Invalidate();
+		}
+		public ScheduleAppointment this[int index]
+		{
+			get
+			{
+				return (ScheduleAppointment)items[index];
+			}
+		}
+		/// <summary>
+		/// Keys are compared without regard to case. The first match in entry order is returned,
+		/// and an unknown key throws.
+		/// </summary>
+		public ScheduleAppointment this[string key]
+		{
+			get
+			{
+				foreach (ScheduleAppointment scheduleappointment2 in items)
+				{
+					if (string.Compare(scheduleappointment2.Key, key, true) == 0)
+					{
+						return scheduleappointment2;
+					}
+				}
+				throw new ArgumentOutOfRangeException("Appointment " + key + " is not in ScheduleAppointmentCollection.");
+			}
+		}
+		int IList.Add(object obj)
+		{
+			if (!(obj is ScheduleAppointment))
+			{
+				throw new ArgumentException();
+			}
+			this.Add((ScheduleAppointment)obj);
+			// Add appends to the end, so the new entry sits at Count - 1 when it was accepted.
+			return this.Count - 1;
+		}
+	}
+}

@@ -1,0 +1,386 @@
+using System;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using Janus.Windows.Schedule;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+namespace Janus.Windows.Schedule
+{
+	public partial class Schedule
+	{
+		void Layout(JanusLayoutReader reader)
+		{
+			Layout(reader,"AppointmentFormatStyle", this.yr);
+			Layout(reader,"AppointmentOnSelectFormatStyle", this.ym);
+			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.yl);
+			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.yu);
+			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas);
+			this.aex = (Color)reader.GetPropertyValue("BorderColor", typeof(Color), SystemColors.WindowFrame);
+			Layout(reader,"CaptionFormatStyle", this.ys);
+			this.BackColor = (Color)reader.GetPropertyValue("BackColor", typeof(Color), SystemColors.Window);
+			this.yg = (Color)reader.GetPropertyValue("BackColorDown", typeof(Color), SystemColors.Window);
+			this.aak = (Font)reader.GetPropertyValue("CaptionHeaderFont", typeof(Font), null);
+			this.FlatBorderColor = (Color)reader.GetPropertyValue("FlatBorderColor", typeof(Color), SystemColors.ControlDark);
+			this.aav = (Color)reader.GetPropertyValue("ForeColor", typeof(Color), Color.Empty);
+			Layout(reader,"DayHeaderFormatStyle", this.yq);
+			Layout(reader,"HeaderFormatStyle", this.yi);
+			Layout(reader,"MonthHeaderFormatStyle", this.yk);
+			this.aaf = (Font)reader.GetPropertyValue("MonthHeaderFont", typeof(Font), null);
+			reader.DeserializeObject("ToolTipFormatStyle", this.ToolTipFormatStyle);
+			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yn);
+			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yo);
+			Layout(reader,"ᒽᓒᓖᓎᒷᓊᓟᓒᓐᓊᓝᓘᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yp);
+			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yj);
+			this.aaj = (Font)reader.GetPropertyValue("ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
+			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yt);
+			this.zy = (int)reader.GetPropertyValue("WatermarkImageColorMatrixAlpha", typeof(int), 255);
+			this.zv = (AlphaMode)reader.GetPropertyValue("WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
+			this.zw = (AlphaMode)reader.GetPropertyValue("WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.zx = (AlphaMode)reader.GetPropertyValue("WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.BackgroundImage = (Image)reader.GetPropertyValue("BackgroundImage", typeof(Image), null);
+			this.aab = (ImageDrawMode)reader.GetPropertyValue("BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
+			this.BorderStyle = (BorderStyle)reader.GetPropertyValue("BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
+			this.afj = (ClockStyle)reader.GetPropertyValue("ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
+			this.yf = (float)reader.GetPropertyValue("ConnectionsLineWidth", typeof(float), 0f);
+			this.afl = (Appearance)reader.GetPropertyValue("DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
+			this.agm = (bool)reader.GetPropertyValue("DrawWorkingHours", typeof(bool), true);
+			this.aam = (bool)reader.GetPropertyValue("DrawCaptionHeader", typeof(bool), true);
+			this.ThemedAreas = (ThemedArea)reader.GetPropertyValue("ThemedAreas", typeof(ThemedArea), ThemedArea.All);
+			this.View = (ScheduleView)reader.GetPropertyValue("View", typeof(ScheduleView), ScheduleView.DayView);
+			// Font is assigned only when one was saved, so the current font is kept otherwise.
+			object font = reader.GetPropertyValue("Font", typeof(Font), null);
+			if (font != null)
+			{
+				this.Font = (Font)font;
+			}
+			this.VisualStyle = (VisualStyle)reader.GetPropertyValue("VisualStyle", typeof(VisualStyle), Janus.Windows.Schedule.VisualStyle.Standard);
+			// The watermark is reset first, so keys missing from "WatermarkImage" end up at their
+			// defaults rather than at the old values.
+			ResetWatermarkImage();
+			reader.DeserializeObject("WatermarkImage", this.aaa);
+			// Area style change is raised once, after all appearance values are in place.
+			OnAreaStyleChanged(EventArgs.Empty);
+		}
+
+		/// <summary>
+		/// The ade flag stays raised for the whole restore and is cleared only after the working
+		/// hours schema has been read.
+		/// </summary>
+		internal void Layout(JanusLayoutReader reader, PersistenceMode mode)
+		{
+			ade = true;
+			
+			PersistenceMode currentPersistenceMode = mode;
+			this.StartTimeMember = (string)reader.GetPropertyValue("StartTimeMember", typeof(string), string.Empty);
+			this.EndTimeMember = (string)reader.GetPropertyValue("EndTimeMember", typeof(string), string.Empty);
+			this.TextMember = (string)reader.GetPropertyValue("TextMember", typeof(string), string.Empty);
+			this.OwnerMember = (string)reader.GetPropertyValue("OwnerMember", typeof(string), string.Empty);
+			this.MultiOwner = (bool)reader.GetPropertyValue("ShowMultiOwnerList", typeof(bool), false);
+
+			bool donLoadFields = true;
+			bool donLoadImageList = true;
+			bool donLoadFormatConditions = true;
+			bool donLoadProempty = true;
+			bool donLoadOproempty = true;
+			bool donLoadStoredFilter = true;
+			bool donLoxDate = true;
+			bool donLoadFilterCondition = true;
+			bool donLoadOwners = true;
+			
+			// PersistenceMode.Layout restores every section. Any other mode restores only the
+			// sections whose flags are set. Owners have no flag check here, so they are rebuilt in
+			// every mode.
+			if (currentPersistenceMode != PersistenceMode.Layout)
+			{
+				donLoadFields = ((currentPersistenceMode & PersistenceMode.Fields) != 0);
+				donLoadImageList = (currentPersistenceMode & PersistenceMode.InternalImageList) != 0;
+				donLoadFormatConditions = ((currentPersistenceMode & PersistenceMode.FormatConditions) != 0);
+				donLoadProempty = (currentPersistenceMode & PersistenceMode.AppearanceProperties) != 0;
+				donLoadOproempty = ((currentPersistenceMode & PersistenceMode.OtherProperties) != 0);
+				donLoadStoredFilter = ((currentPersistenceMode & PersistenceMode.StoredFilters) != 0);
+				donLoxDate = (currentPersistenceMode & PersistenceMode.Dates) != 0;
+				donLoadFilterCondition = (currentPersistenceMode & PersistenceMode.FilterCondition) != 0;
+			}
+			
+			if (donLoadFields)
+			{
+				PropertyValue myFieldsValue = reader["Fields"];
+				// The collection is replaced even when the key is absent. Restoring a layout
+				// without "Fields" therefore leaves the control with no fields.
+				this.adc = new ScheduleFieldCollection(this);
+				if (myFieldsValue != null)
+				{
+					myFieldsValue.DeserializeObject(this.adc);
+
+				}
+			}
+			if (donLoadOwners)
+			{
+				PropertyValue myOwnersvalue = reader["Owners"];
+				this.za = new ScheduleAppointmentOwnerCollection(this);
+				if (myOwnersvalue != null)
+				{
+					myOwnersvalue.DeserializeObject(this.za);
+				}				
+				// List view items are rebuilt from the new owner collection, because it has just
+				// replaced the previous one.
+				this.InitListViewItems(true);
+			}
+
+			// Stored filters are read before the filter condition so that the fallback below
+			// searches the restored filters.
+			if (donLoadStoredFilter)
+			{
+				PropertyValue myOwnersvalue = reader["StoredFilters"];
+				this.agt = new ScheduleStoredFilterCollection(this);
+				if (myOwnersvalue != null)
+				{
+					reader.DeserializeObject("StoredFilters", this.agt);
+				}
+			}
+
+			if (donLoadFilterCondition)
+			{
+				PropertyValue propertyValue = reader["FilterCondition"];
+				if (propertyValue != null)
+				{
+					this.aej = new ScheduleFilterCondition();
+					// The link back to this control is set before deserializing, while the
+					// condition is being filled.
+					this.aej.FilterCondition.all = this;
+					propertyValue.DeserializeObject((ScheduleFilterCondition)this.aej);
+					FilterConditionChanged();
+				}
+				else
+				{
+					// When no explicit condition was saved, the first stored filter that reports
+					// itself selected becomes the active filter. If none is selected, aej keeps
+					// its previous value.
+					foreach (ScheduleStoredFilter filter in this.agt)
+					{
+						if (filter.IsSelected())
+						{
+							this.aej = filter;
+							break;
+						}
+					}
+				}
+			}
+
+			PropertyValue applyToEverything;
+			if (donLoadFormatConditions)
+			{
+				applyToEverything = reader["FormatConditions"];
+				this.aei = new ScheduleFormatConditionCollection(this);
+				if (applyToEverything != null)
+				{
+					applyToEverything.DeserializeObject(this.aei);
+				}
+			}
+
+			if (donLoadImageList)
+			{
+				this.ReadImageList(reader);
+			}
+
+			if (donLoadProempty)
+			{
+				this.Layout(reader);
+			}
+			
+			if (donLoadOproempty)
+			{
+				this.ReadOtherProperties(reader);
+			}
+
+			if (donLoxDate)
+			{
+				// Unlike fields and owners, the dates collection is replaced only when "Dates" is
+				// present, so the current dates survive a layout that has none.
+				applyToEverything = reader["Dates"];
+				if(applyToEverything!=null)
+				{
+					this.zf = new DateCollection(this);
+					reader.DeserializeObject("Dates", this.zf);
+				}
+			}
+            // Working hours are restored in every mode. The range collection must exist before the
+            // schema below, which is built over it.
+            PropertyValue workingHoursValue = reader["WorkingHours"];
+            this.zg = new ScheduleHourRangeCollection(this);
+            if (workingHoursValue != null)
+            {
+                workingHoursValue.DeserializeObject(this.zg);
+            }
+            
+			this.zh = new WorkingHoursSchema(this, this.zg);
+			
+			applyToEverything = reader["WorkingHoursSchema"];
+			if (applyToEverything != null)
+			{
+				applyToEverything.DeserializeObject(this.zh);
+			}
+			
+			ade = false;
+		}
+
+		void WriteFields(JanusLayoutWriter writer)
+		{
+			if (this.adc.Count > 0)
+			{
+				writer.AddValue("Fields", this.adc);
+			}
+		}
+
+		void WriteOwners(JanusLayoutWriter writer)
+		{
+			if (this.za.Count > 0)
+			{
+				writer.AddValue("Owners", this.za);
+			}
+		}
+		
+		void WriteDates(JanusLayoutWriter writer)
+		{
+			if (this.zf.Count > 0)
+			{
+				writer.AddValue("Dates", this.zf);
+			}
+		}
+
+		void WriteStoredFilters(JanusLayoutWriter writer)
+		{
+			if (this.agt.Count > 0)
+			{
+				writer.AddValue("StoredFilters", this.agt);
+			}
+		}
+
+		void WriteFilterCondition(JanusLayoutWriter writer)
+		{
+			// Only an explicit ScheduleFilterCondition is written. A selected stored filter held
+			// in aej is restored through its selection state instead.
+			if (this.aej != null && this.aej is ScheduleFilterCondition)
+			{
+				writer.AddValue("FilterCondition", this.aej);
+			}
+		}
+
+		void WriteFormatConditions(JanusLayoutWriter writer)
+		{
+			if (this.aei.Count > 0)
+			{
+				writer.AddValue("FormatConditions", this.aei);
+			}
+		}
+
+		internal void Layout(JanusLayoutWriter writer, PersistenceMode mode)
+		{
+			if ((mode & PersistenceMode.Fields) != 0)
+			{
+				this.WriteFields(writer);
+			}
+			
+			if ((mode & PersistenceMode.Owners) != 0)
+			{
+				this.WriteOwners(writer);
+			}
+			
+			if ((mode & PersistenceMode.FormatConditions) != 0)
+			{
+				this.WriteFormatConditions(writer);
+			}
+
+			if ((mode & PersistenceMode.StoredFilters) != 0)
+			{
+				this.WriteStoredFilters(writer);
+			}
+			if ((mode & PersistenceMode.FilterCondition) != 0)
+			{
+				this.WriteFilterCondition(writer);
+			}
+			if ((mode & PersistenceMode.InternalImageList) != 0)
+			{
+				this.WriteImageList(writer);
+			}
+			
+			// Dates are written only in DayView and only for two or more dates. A single date is
+			// not saved, and the reader then keeps the current dates.
+			if ((mode & PersistenceMode.Dates) != 0 && this.View == ScheduleView.DayView && this.zf.Count > 1)
+			{
+				this.WriteDates(writer);
+			}
+			if ((mode & PersistenceMode.AppearanceProperties) != 0)
+			{
+				this.WriteAppearanceProperties(writer);
+			}
+			if ((mode & PersistenceMode.OtherProperties) != 0)
+			{
+				this.WriteOtherProperties(writer);
+			}
+			
+			// Empty member names are omitted, and the reader defaults each one to string.Empty, so
+			// a round trip yields the same value.
+			if (this.StartTimeMember != string.Empty)
+			{
+				writer.AddValue("StartTimeMember", this.StartTimeMember);
+			}
+			if (this.EndTimeMember != string.Empty)
+			{
+				writer.AddValue("EndTimeMember", this.EndTimeMember);
+			}
+			if (this.TextMember != string.Empty)
+			{
+				writer.AddValue("TextMember", this.TextMember);
+			}
+			if (this.OwnerMember != string.Empty)
+			{
+				writer.AddValue("OwnerMember", this.OwnerMember);
+			}
+			// The flag is written only when true, which matches the reader's default of false.
+			if (this.agu)
+			{
+				writer.AddValue("ShowMultiOwnerList", this.agu); 
+			}
+			
+			if (this.zh.ShouldSerialize())
+			{
+				writer.AddValue("WorkingHoursSchema", this.zh); 
+			}
+		}
+
+		/// <summary>
+		/// Each value falls back to the property of the fresh ImageList, so a missing key keeps the
+		/// ImageList default.
+		/// </summary>
+		void ReadImageList(JanusLayoutReader reader)
+		{
+			if (this.afp != null)
+			{
+				this.afp = null;
+			}
+			this.afp = new ImageList();
+			// ColorDepth and ImageSize are set before ImageStream, because changing either one on
+			// a populated ImageList discards its images.
+			this.afp.ColorDepth = (ColorDepth)reader.GetPropertyValue("ImageListColorDepth", typeof(ColorDepth), this.afp.ColorDepth);
+			this.afp.ImageSize = (System.Drawing.Size)reader.GetPropertyValue("ImageListSize", typeof(System.Drawing.Size), this.afp.ImageSize);
+			this.afp.ImageStream = (ImageListStreamer)reader.GetPropertyValue("ImageListImageStream", typeof(ImageListStreamer), this.afp.ImageStream);
+			this.afp.TransparentColor = (Color)reader.GetPropertyValue("ImageListTransparentColor", typeof(Color), this.afp.TransparentColor);
+		}
+
+		void WriteImageList(JanusLayoutWriter writer)
+		{
+			// An empty or absent list writes nothing, and the reader then produces an empty list
+			// with default settings.
+			if (this.afp != null && this.afp.Images.Count > 0)
+			{
+				writer.AddValue("ImageListColorDepth", this.afp.ColorDepth);
+				writer.AddValue("ImageListSize", this.afp.ImageSize);
+				writer.AddValue("ImageListImageStream", this.afp.ImageStream);
+				writer.AddValue("ImageListTransparentColor", this.afp.TransparentColor);
+			}
+		}
+	}
+}

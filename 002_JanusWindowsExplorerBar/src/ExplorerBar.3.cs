@@ -1,0 +1,1453 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using System.Drawing.Design;
+using System.Drawing.Drawing2D;
+using Janus.Windows.ExplorerBar.Design;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+namespace Janus.Windows.ExplorerBar
+{
+	/// <summary>
+	/// Represents a control similar to the Outlook Bar
+	/// </summary>
+	public partial class ExplorerBar : System.Windows.Forms.Control, IExplorerBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	{
+	    /// <summary>
+	    /// Paints, in this order, the background (themed or from BackgroundFormatStyle), the
+	    /// background image, optionally the border, and then the watermark. Everything is limited
+	    /// to the part of rec inside gr. When that intersection is empty nothing is painted, border
+	    /// and watermark included.
+	    /// </summary>
+	    private void DrawBackground(Graphics g,Rectangle gr,Rectangle rec,bool paintBorder)
+		{
+            // define where the background and border will be drawn
+			Rectangle view=Rectangle.Intersect(rec,gr);
+			
+			Brush brush=null;
+
+			// if the view is null don't do nothing
+			if (view.Width==0 || view.Height==0) return;
+
+            // Any exception in this block falls back to a flat BackColor fill of the view.
+            try
+            {
+                // The themed path is used only when the background area is themed and a theme
+                // style is chosen. BackgroundFormatStyle is not used then.
+                if (this.IsVisualStyleAreas(ThemedArea.Background) && this.BackgroundThemeStyle != BackgroundThemeStyle.None)
+                {
+                    // The themed gradient brush is built on first use from the first three images
+                    // of hk and shared with the border code below, so hk must hold at least three
+                    // images.
+                    if (this.iy == null) this.iy = new ThemedGradientBrush(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                    // just call the function that would call a different method for each "VisualStyle"
+                    DrawBackground(g, this.BackgroundThemeStyle, this.hh, view, ExplorerArea.Background, false, false, this.Enabled, false);
+                }
+                else
+                {
+                    // Whatever brush is held at the end of the method is disposed there, so the
+                    // brush returned by Background is owned by this method.
+                    brush = this.hv.Background(this.ClientRectangle);
+                    if (brush != null)
+                    {
+                        g.FillRectangle(brush, view);
+                        hv.Unfade();
+                    }
+                }
+            } catch
+            {
+                // if an error occurs use the Back color
+                brush = new SolidBrush(this.BackColor);
+                g.FillRectangle(brush, view);
+            }
+
+            // check if we have to draw a background image
+            if (BackgroundImage != null)
+            {
+                // The image is placed against gr, the whole area, not against view. Partial
+                // repaints therefore line up with the rest of the image.
+                switch (hr)
+                {
+                    case ImageDrawMode.Centered:
+                        DrawCenteredImage(g, BackgroundImage, gr, view);
+                        break;
+                    case ImageDrawMode.Stretched:
+                        DrawStretchedImage(g, BackgroundImage, gr, view);
+                        break;
+                    case ImageDrawMode.Tiled:
+                        DrawTiledImage(g, BackgroundImage, gr, view);
+                        break;
+                }
+            }
+            
+            // if we have to we
+            // draw the borders
+			if (paintBorder)
+			{
+				Rectangle rect=this.ClientRectangle;
+                // draw the border
+				this.VampreBorders();
+				// A Flat border is always drawn plainly, even when the border area is themed.
+				if (!this.IsVisualStyleAreas(ThemedArea.Border) || this.BorderStyle == BorderStyle.Flat)
+				{
+					Color col=hv.BackColor;
+                              
+                    // The rectangle returned by the border drawing is stored in hh. It is used for
+                    // the watermark and by EnsureVisible as the visible bounds.
+                    this.hh = InternalPaint.MyDrawBorder(g, col, this.hm, ClientRectangle, this.BorderStyle);
+				}
+				else
+				{
+					if (this.iy == null) this.iy = new ThemedGradientBrush(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+					
+					// Office2003, set directly or reached through Default with an Office2003
+					// VisualStyle, gets a single light border. Other styles get the gradient
+					// border, with a light line drawn on the rectangle that call returns.
+					if (this.VisualStyleAreas.BorderStyle == VisualStyle.Office2003 ||
+						(this.VisualStyleAreas.BorderStyle == VisualStyle.Default && this.VisualStyle == VisualStyle.Office2003))
+					{
+						this.hh = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, rect);
+					}
+					else
+					{
+						this.hh = InternalPaint.MyDrawBorder(g,this.iy.Gradient ,rect);
+						this.hh = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, this.hh);
+					}
+				}
+			}
+
+            // Painted last so it lies over the background image and the border. When paintBorder
+            // is false, hh keeps the value from an earlier call.
+            WatermarkImage.Paint(g, this.hh);
+			
+			if (brush!= null)
+			{
+				brush.Dispose();
+				brush = null;
+			}
+		}
+
+		// internal paintings, paints only portions of the bar
+		internal void DrawGroupBackground(Graphics g,ExplorerBarGroup gr,Rectangle vw,Brush back,Rectangle grouprecback)
+		{
+			// Only the part of the group rectangle inside vw is painted, and nothing when they do
+			// not overlap. back may be null, in which case only the image is drawn. The group
+			// image is positioned against vw, not against the group rectangle.
+			Rectangle view=Rectangle.Intersect(grouprecback,vw);
+
+			if (view.Width<=0 || view.Height<=0) return;
+
+			if (back!=null) g.FillRectangle(back,view);
+
+			if (gr.BackgroundImage != null)
+			{
+				switch (gr.BackgroundImageDrawMode)
+				{
+					case ImageDrawMode.Centered:
+                        DrawCenteredImage(g, gr.BackgroundImage, vw, view);
+						break;
+					case ImageDrawMode.Stretched:
+						DrawStretchedImage(g, gr.BackgroundImage,vw, view);
+						break;
+					case ImageDrawMode.Tiled:
+                        DrawTiledImage(g, gr.BackgroundImage, vw, view);
+						break;
+				}
+			}
+		}
+		
+		/// <summary>
+		/// Tiles start at the top-left corner of imageLocation; the last row and column can extend
+		/// past its right and bottom edges. Each tile advances by the image size, so width and
+		/// height must be above zero for the loops to end.
+		/// </summary>
+		void DrawTiledImage(Graphics g, Image image, Rectangle imageLocation,Rectangle view)
+		{
+			Rectangle rectImages;
+			int x=imageLocation.X;
+			int y=imageLocation.Y;
+
+			while(y<imageLocation.Bottom) 
+			{
+				while(x<imageLocation.Right) 
+				{
+					rectImages=new Rectangle(x,y,image.Width,image.Height);
+					g.DrawImage(image,rectImages,0,0,image.Width,image.Height,GraphicsUnit.Pixel);
+					x+=image.Width;
+				}
+                // X returns to the left edge for every new row.
+                x=imageLocation.X;
+                y+=image.Height;
+			}
+		}
+		
+        /// <summary>
+        /// Returns or sets the WatermarkImage used on the background of the ExplorerBar
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("Indicates how to draw a watermark image in the background.")]
+        public ExplorerBarWatermarkImage WatermarkImage
+        {
+            get
+            {
+                // Created on first access, so the property never returns null.
+                if (this.hs == null)
+                    this.hs = new ExplorerBarWatermarkImage(this);
+                return this.hs;
+            }
+        }
+
+        public bool ShouldSerializeWatermarkImage()
+        {
+            // A watermark that was never accessed has nothing to save, and this check avoids
+            // creating it just to ask.
+            if (this.hs == null)
+                return false;
+
+            return this.hs.ShouldSerialize();
+        }
+
+        public void ResetWatermarkImage()
+        {
+            this.WatermarkImage.Reset();
+        }
+
+		void DrawCenteredImage(Graphics g, Image image, Rectangle imageLocation,Rectangle view)
+		{
+			Rectangle imageRect;
+			// The image is centered on imageLocation. An image larger than the area gets a
+			// negative offset and is cropped equally on both sides. Example: area width 200 and
+			// image width 50 put the image at X + 75.
+			int x=imageLocation.X+(imageLocation.Width-image.Width)/2;
+			int y=imageLocation.Y+(imageLocation.Height-image.Height)/2;
+
+			imageRect=new Rectangle(x,y,image.Width,image.Height);
+			g.DrawImage(image,imageRect,0,0,image.Width,image.Height,GraphicsUnit.Pixel);
+		}
+		
+		void DrawStretchedImage(Graphics g, Image image, Rectangle imageLocation,Rectangle view)
+		{
+			// The whole image is scaled to imageLocation, without keeping its aspect ratio.
+			g.DrawImage(image,imageLocation,0,0,image.Width,image.Height,GraphicsUnit.Pixel);
+		}	
+
+		/// <summary>
+		/// Returns or sets the image size of the groups and of their items
+		/// </summary>
+        [Description("Determines the size that images will have when drawing a group or an item.")]
+		[Localizable(true)]
+		public Size ImageSize
+		{
+			get{return this.ht;}
+			set
+			{
+				if (this.ht!=value)
+				{
+					this.ht=value;
+					ResetLayout();
+				}
+			}
+		}
+		
+		/// <summary>
+		/// Indicates is has to serialize the ImageSize provperty
+		/// </summary>
+		/// <returns></returns>
+		public bool ShouldSerializeImageSize()
+		{
+			// Size.Empty is the default. ResetImageSize restores it through the setter, so the
+			// layout is reset only when the size actually changes.
+			return !this.ht.Equals(Size.Empty);
+		}
+		
+		/// <summary>
+		/// Resets the size of the image
+		/// </summary>
+		public void ResetImageSize()
+		{
+			ImageSize=Size.Empty;
+		}
+
+        /// <summary>
+        /// Returns or sets the collection of images associated to the groups
+        /// </summary>
+        /// <remarks>
+        /// To associate an image with a group or an item set its ImageIndex proprety to the index of the 
+        /// image in the ImageList
+        /// </remarks>
+        [Description("The ImageList that contains the Image objects used by the ExplorerBarGroup and ExplorerBarItem objects.")]
+        [DefaultValue(null)]
+        public ImageList ImageList
+        {
+            get { return this.hu; }
+            set
+            {
+                if (this.hu != value) this.hu = value;
+            }
+        }
+        ExplorerBar IExplorerBarOwner.ExplorerBar
+        {
+            get { return this; }
+        }
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object that was used to draw the control back color and background image
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("The ExplorerBarFormatStyle object used to draw background of the ExplorerBar control.")]
+        public ExplorerBarFormatStyle BackgroundFormatStyle
+        {
+            get
+            {
+                return this.hv;
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the BackgroundFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeBackgroundFormatStyle()
+        {
+            return (this.hv.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the back color of the control to the default value
+        /// </summary>
+        public void ResetBackgroundFormatStyle()
+        {
+            // Layout is reset only when the style held non-default values.
+            if (this.hv.ShouldSerialize())
+            {
+                this.hv.Reset();
+                ResetLayout();
+            }
+        }
+
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the groups' header
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("The ExplorerBarFormatStyle object used to draw the groups' header in the ExplorerBar control.")]
+        public ExplorerBarFormatStyle GroupsFormatStyle
+        {
+            get
+            {
+                return this.hw;
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the GroupsFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeGroupsFormatStyle()
+        {
+            return (this.hw.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the format styles used to draw the groups to the default vales
+        /// </summary>
+        public void ResetGroupsFormatStyle()
+        {
+            if (this.hw.ShouldSerialize())
+            {
+                this.hw.Reset();
+                ResetLayout();
+            }
+        }
+
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the header of the ExplorerBarGroup marked as special
+        /// </summary>
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the header of the ExplorerBarGroup marked as special in the ExplorerBar control.")]
+        public ExplorerBarFormatStyle SpecialGroupsFormatStyle
+        {
+            get
+            {
+                return this.hx;
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the SpecialGroupsFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeSpecialGroupsFormatStyle()
+        {
+            return (this.hx.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the SpecialGroupsFormatStyle to the default values
+        /// </summary>
+        public void ResetSpecialGroupsFormatStyle()
+        {
+            if (this.hx.ShouldSerialize())
+            {
+                this.hx.Reset();
+                ResetLayout();
+            }
+        }
+
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw items
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the items in the ExplorerBar control.")]
+        public ExplorerBarFormatStyle ItemsFormatStyle
+        {
+            get
+            {
+                return this.hy;
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the ItemsFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeItemsFormatStyle()
+        {
+            return (this.hy.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the itemsFormatStyle to the default values
+        /// </summary>
+        public void ResetItemsFormatStyle()
+        {
+            if (this.hy.ShouldSerialize())
+            {
+                this.hy.Reset();
+                // Items use a Blend of 0.55 after a reset. It is assigned after Reset() so that
+                // Reset cannot replace it.
+                this.hy.Blend = 0.55f;
+                ResetLayout();
+            }
+        }
+
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the selected item
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the selected item in the ExplorerBar control.")]
+        public ExplorerBarFormatStyle SelectedItemFormatStyle
+        {
+            get
+            {
+                return this.hz;
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the SelectedItemFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeSelectedtemFormatStyle()
+        {
+            return (this.hz.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the selecteItemFormatStyle to the default values
+        /// </summary>
+        public void ResetSelectedItemFormatStyle()
+        {
+            this.hz.Reset();
+        }
+        private ExplorerBarItem CurrentItem
+        {
+            get { return this.ia; }
+            set
+            {
+                this.ia = value;
+                if (value != null)
+                    this.Invalidate(value.Bounds);
+            }
+        }
+        private ExplorerBarGroup CurrentGroup
+        {
+            get { return this.ib; }
+            set
+            {
+                this.ib = value;
+                // One extra pixel on each side of the header is repainted as well.
+                if (value != null)
+                    this.Invalidate(Rectangle.Inflate(value.HeaderBounds, 1, 1));
+            }
+        }
+        /// <summary>
+        /// Indicates is a key sequence contains an access mnemonic
+        /// </summary>
+        [DefaultValue(true)]
+        public bool UseMnemonic
+        {
+            get { return this.ic; }
+            set
+            {
+                if (this.ic != value)
+                {
+                    this.ic = value;
+                    ResetLayout();
+                }
+            }
+        }
+        /// <summary>
+        /// Returns or sets the selected item
+        /// </summary>
+        /// <remarks>
+        /// If the property KeepSelection is true, the selected item will still appear selected
+        /// even id the user clicks on a different item
+        /// An item is selected by setting this property.
+        /// </remarks>
+        [DefaultValue(null)]
+        [Browsable(false)]
+        public ExplorerBarItem SelectedItem
+        {
+            get { return this.id; }
+            set
+            {
+                // The old item is cleared before the new one is flagged, so this property leaves
+                // at most one item with _Selected set. The whole control is repainted because the
+                // two items can be far apart.
+                if (this.id != value)
+                {
+                    if (this.id != null)
+                        this.id._Selected = false;
+                    this.id = value;
+                    if (this.id != null)
+                        this.id._Selected = true;
+                    Invalidate();
+                }
+            }
+        }
+        /// <summary>
+        /// Indicates if the ExplorerBarItem appears selected when the user clicks on it.
+        /// </summary>
+        /// <remarks>
+        /// To manually select an item set the SelectedItem property of the control to that item.
+        /// </remarks>
+        [DefaultValue(false)]
+        [Description("Indicates if the ExplorerBarItem appears selected when the user clicks on it.")]
+        public bool KeepSelection
+        {
+            get { return this.ie; }
+            set
+            {
+                if (this.ie != value)
+                {
+                    this.ie = value;
+                    Invalidate();
+                }
+            }
+        }
+        /// <summary>
+        /// Indicates whether to serialize the HoverItemsFormatStyle property
+        /// </summary>
+        /// <returns></returns>
+        public bool ShouldSerializeHoverItemFormatStyle()
+        {
+            return (this.ig.ShouldSerialize());
+        }
+        /// <summary>
+        /// Resets the HoveritemsFormatStyle to the default values
+        /// </summary>
+        public void ResetHoverItemFormatStyle()
+        {
+            this.ig.Reset();
+        }
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the items when the mouse is over them
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the items in the ExplorerBar control when the mouse is over them.")]
+        public ExplorerBarFormatStyle HoverItemFormatStyle
+        {
+            get
+            {
+                return this.ig;
+            }
+        }
+
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the groups' header when the mouse is over them
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the groups' header in the ExplorerBar control when the mouse is over them.")]
+        public ExplorerBarFormatStyle HoverGroupFormatStyle
+        {
+            get
+            {
+                return this.ih;
+            }
+        }
+
+        public void ResetHoverGroupFormatStyle()
+        {
+            this.ih.Reset();
+        }
+        public bool ShouldSerializeHoverGroupFormatStyle()
+        {
+            return (this.ih.ShouldSerialize());
+        }
+        /// <summary>
+        /// Returns the ExplorerBarFormatStyle object used to draw the header of special groups when the mouse is over them
+        /// </summary>
+        [TypeConverter(typeof(ExpandableObjectConverter))]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        [Description("Returns the ExplorerBarFormatStyle object used to draw the header of ExplorerBarGroup marked as special when the mouse is over them.")]
+        public ExplorerBarFormatStyle HoverSpecialGroupFormatStyle
+        {
+            get
+            {
+                return this.ii;
+            }
+        }
+        public void ResetHoverSpecialGroupFormatStyle()
+        {
+            this.ii.Reset();
+        }
+        public bool ShouldSerializeHoverSpecialGroupFormatStyle()
+        {
+            return (this.ii.ShouldSerialize());
+        }
+
+        /// <summary>
+        /// Returns or sets the space between columns
+        /// </summary>
+        [Description("The space, in pixels, between columns of groups.")]
+        [DefaultValue(10)]
+        public int ColumnSeparation
+        {
+            get { return this.ij; }
+            set
+            {
+                if (this.ij != value)
+                {
+                    this.ij = value;
+                    // Relayout is skipped unless this.it is above 1.
+                    if (this.it > 1)
+                        ResetLayout();
+                }
+            }
+        }
+        /// <summary>
+        /// Returns or sets the vertical space between groups
+        /// </summary>
+        [DefaultValue(10)]
+        [Description("The vertical space, in pixels, between groups.")]
+        public int GroupSeparation
+        {
+            get { return this.ik; }
+            set
+            {
+                if (this.ik != value)
+                {
+                    this.ik = value;
+                    ResetLayout();
+                }
+            }
+        }
+        /// <summary>
+        /// Returns or sets the left margin for the control
+        /// </summary>
+        [Description("The left margin for the ExplorerBar control.")]
+        [DefaultValue(6)]
+        public int LeftMargin
+        {
+            get { return this.il; }
+            set
+            {
+                if (this.il != value)
+                {
+                    this.il = value;
+                    ResetLayout();
+                }
+            }
+        }
+        /// <summary>
+        /// Returns or sets the right margin for the control
+        /// </summary>
+        [Description("The left right for the ExplorerBar control.")]
+        [DefaultValue(6)]
+        public int RightMargin
+        {
+            get { return this.im; }
+            set
+            {
+                if (this.im != value)
+                {
+                    this.im = value;
+                    ResetLayout();
+                }
+            }
+        }
+        /// <summary>
+        /// Returns or sets the top margin for the control
+        /// </summary>
+        [Description("The top margin for the ExplorerBar control.")]
+        [DefaultValue(6)]
+        public int TopMargin
+        {
+            get { return this.io; }
+            set
+            {
+                if (this.io != value)
+                {
+                    this.io = value;
+                    ResetLayout();
+                }
+            }
+        }
+        #region scrollupdown
+        /// <summary>
+        /// Handles OnMouseDown from the scroller
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void Scroller_OnMouseDown(object sender, MouseEventArgs e)
+        {
+            // The scroller's event coordinates are relative to the scroller. The cursor position
+            // is therefore converted to this control's client coordinates, and the event is raised
+            // here as if it happened on the bar. Button, click count and delta are kept.
+            Point p = Cursor.Position;
+            p = this.PointToClient(p);
+            MouseEventArgs ev = new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta);
+            this.OnMouseDown(ev);
+        }
+        /// <summary>
+        /// Handles OnMouseUp from the scroller
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void Scroller_OnMouseUp(object sender, MouseEventArgs e)
+        {
+            Point p = Cursor.Position;
+            p=this.PointToClient(p);
+            MouseEventArgs ev = new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta);
+            this.OnMouseUp(ev);
+        }
+        /// <summary>
+        /// Handles OnMouseMove from the scroller
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void Scroller_OnMouseMove(object sender, MouseEventArgs e)
+        {
+            Point p = Cursor.Position;
+            p=this.PointToClient(p);
+            MouseEventArgs ev = new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta);
+            this.OnMouseMove(ev);
+        }
+        /// <summary>
+        /// Handles OnLocationChanged from the scrollController 
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void scrollDownButtonV1_OnLocationChanged(object sender, EventArgs e)
+        {
+            // Groups are narrowed by the scroller width when the scroller is visible and widened
+            // when it is hidden. Under right-to-left they are also moved right by that width,
+            // leaving room for the scroller on the left. The change is applied to the current
+            // bounds, so it has to run exactly once per visibility change.
+            int dif = 0;
+            int dif1 = 0;
+            if (gs.Visible)
+            {
+                dif -= this.gs.Width;
+            }
+            else dif += gs.Width;
+
+            if (this.RightToLeft == RightToLeft.Yes)
+                if (gs.Visible) dif1 += this.gs.Width;
+                else dif1 -= this.gs.Width;
+
+            foreach (ExplorerBarGroup gr in this.hj)
+            {
+                if (gr.Visible)
+                {
+                    Rectangle r = gr.HeaderBounds;
+                    r.Width += dif;
+                    // add x difference
+                    r.X += dif1;
+                    gr.HeaderBounds = r;
+
+                    foreach (ExplorerBarItem it in gr.Items)
+                    {
+                        if (gr.Expanded && it.Visible)
+                        {
+                            r = it.Bounds;
+                            r.Width += dif;
+                            r.X += dif1;
+                            it.Bounds = r;
+                        }
+                    }
+                    r = gr.HeaderFullBounds;
+                    r.Width += dif;
+                    r.X += dif1;
+                    gr.HeaderFullBounds = r;
+                }
+            }
+            this.Invalidate(true);
+        }
+        /// <summary>
+        /// Ensures the group is visible
+        /// </summary>
+        /// <param name="group"></param>
+        /// <remarks>
+        /// This method is useful when you have a lot of groups in your InlookBar and you want to show a specific group
+        /// this method is also called by the EnsureVisible method with an item as its parameter()
+        /// </remarks>
+        public void EnsureVisible(ExplorerBarGroup group)
+        {
+            // Update() processes pending paint messages before any bounds are read.
+            if (!this.ho) this.Update();
+
+            // The bottom check uses HeaderFullBounds; when that is empty the header bounds are
+            // used instead.
+            Rectangle rec = group.HeaderFullBounds;
+            if (rec.IsEmpty) rec = group.HeaderBounds;
+
+            // Counts how many 8-pixel scroller steps bring the header top down to hh.Top. Example:
+            // header Y -20 and top 2 go -20, -12, -4, 4, so three steps and iw drops by 3.
+            // ResetLayout then places everything from the new iw.
+            if (group.HeaderBounds.Top < hh.Top && iw > 0)
+            {
+                int t = group.HeaderBounds.Y;
+                int offs = iw;
+                while (t < hh.Top || iw == 0)
+                {
+                    t += 8;
+                    offs--;
+                }
+                iw = offs;
+                this.ResetLayout();
+            }
+            else if (rec.Bottom > hh.Bottom)
+            {
+                // Same counting in the other direction. A bottom of 300 against a visible bottom
+                // of 280 goes 300, 292, 284, 276, so iw grows by 3.
+                int bt = rec.Bottom;
+                int offs = iw;
+                while (bt > hh.Bottom || iw == gs.Maximum)
+                {
+                    bt -= 8;
+                    offs++;
+                }
+                iw = offs;
+                this.ResetLayout();
+            }
+        }
+        /// <summary>
+        /// Ensures that an item is visible
+        /// </summary>
+        /// <param name="item"></param>
+        /// <remarks>
+        /// This method is useful when you have a lot of groups with a  lot of items in your InlookBar and 
+        /// you want to show a specific item. If the item exists you need only to set its Ensure visible property to true
+        /// </remarks>
+        public void EnsureVisible(ExplorerBarItem item)
+        {
+            if (!this.ho) this.Update();
+            // A collapsed group is expanded first and painted at once, so the item has bounds to
+            // measure before scrolling.
+            if (item.Group != null)
+                if (!item.Group.Expanded)
+                {
+                    item.Group.Expanded = true;
+                    Update();
+                }
+            // Same 8-pixel step counting as for groups, using the item's own bounds.
+            if (item.Bounds.Y < hh.Top && iw > 0)
+            {
+                int t = item.Bounds.Y;
+                int offs = iw;
+                while (t < hh.Top || iw == 0)
+                {
+                    t += 8;
+                    offs--;
+                }
+                iw = offs;
+                this.ResetLayout();
+            }
+            else if (item.Bounds.Bottom > hh.Bottom)
+            {
+                int bt = item.Bounds.Bottom;
+                int offs = iw;
+                while (bt > hh.Bottom || iw == gs.Maximum)
+                {
+                    bt -= 8;
+                    offs++;
+                }
+                iw = offs;
+                this.ResetLayout();
+            }
+        }
+        /// <summary>
+        /// scrolls the groups up or down
+        /// </summary>
+        /// <param name="dif"></param>
+        /// <remarks>
+        /// This method is called when the user turns the mouse wheel.
+        /// </remarks>
+        private void Scroll(int dif)
+        {
+            if (this.Created)
+                if (this.ClientRectangle.Width > 0)
+                    if (this.ClientRectangle.Height > 0)
+                    {
+                        // Only the sign of dif is used, so a multi-notch roll still moves the
+                        // scroller by a single step. A negative value (wheel toward the user)
+                        // increases Value.
+                        if (dif < 0)
+                        {
+                            if (gs.Visible)
+                                gs.Value += 1;
+                        }
+                        else if (dif > 0)
+                        {
+                            if (this.gs.Visible)
+                                gs.Value -= 1;
+                        }
+                    }
+        }
+        /// <summary>
+        /// overrides WndProc to capture Mosuewheel events
+        /// </summary>
+        /// <param name="msg"></param>
+        protected override void WndProc(ref Message msg)
+        {
+            // Wheel messages are handled here and never reach base.WndProc, so the MouseWheel
+            // event is not raised for this control.
+            if (msg.Msg == 522) //WM_MOUSEWHEEL
+            {
+                // WM_MOUSEWHEEL keeps the signed wheel delta in the high word of WParam. Dividing
+                // by 65536 extracts it, and dividing by 120 turns it into notches. One notch away
+                // from the user gives 0x00780000 = 7864320, /65536 = 120, /120 = 1. A delta below
+                // 120 gives 0 and scrolls nothing.
+                int t = (int)msg.WParam / 65536 / 120;
+                this.Scroll(t);
+            }
+            else
+            {
+                base.WndProc(ref msg);
+            }
+        }
+        #endregion
+        /// <summary>
+        /// Handles OnScroll event from the scroller
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void panel_Scroll(object sender, EventArgs e)
+        {
+            // Each scroller unit is 8 pixels, the same step EnsureVisible counts in. The
+            // difference is taken before iw is overwritten, because iw holds the offset already
+            // applied to the bounds. Example: iw 3 and Value 5 give -16, so every header and item
+            // moves up 16 pixels.
+            int difference = (iw-gs.Value)*8;
+            iw = gs.Value;
+
+            Rectangle r;
+            // Bounds are shifted in place instead of through a full relayout. Items of collapsed
+            // groups are left as they are.
+            foreach (ExplorerBarGroup gr in this.hj)
+            {
+                if (gr.Visible)
+                {
+                    r = gr.HeaderBounds;
+                    r.Y += difference;
+                    gr.HeaderBounds = r;
+
+                    foreach (ExplorerBarItem it in gr.Items)
+                    {
+                        if (gr.Expanded && it.Visible)
+                        {
+                            r = it.Bounds;
+                            r.Y += difference;
+                            it.Bounds = r;
+                        }
+                    }
+                    r = gr.HeaderFullBounds;
+                    r.Y += difference;
+                    gr.HeaderFullBounds = r;
+                }
+            }
+            this.Invalidate(true);
+        }
+
+        internal void DrawGroupTopularea(Graphics g, Janus.Windows.ExplorerBar.ExplorerBarGroup gr)
+        {
+            g.FillRectangle(SystemBrushes.Control, gr.HeaderFullBounds);
+        }
+
+		/// <summary>
+		/// Handles the focus the in/out for a specific item
+		/// </summary>
+		/// <param name="item"></param>
+		internal void AddContainer(ExplorerBarItem item)
+		{
+			// An item no longer marked Container loses its container control, which is disposed.
+			// Nothing else is done.
+			if (item.Container==false) 
+			{
+				if (item.ContainerControl!=null)
+				{
+					item.ContainerControl.Dispose();
+					item.ContainerControl=null;
+				}
+				return;
+			}
+			if (item.ContainerControl==null)
+			{
+				ExplorerBarContainerControl cc=new ExplorerBarContainerControl(this,item); 
+				item.ContainerControl=cc;
+				// The new control starts with empty bounds. inside is cleared while Bounds is set
+				// and restored afterwards.
+				cc.inside=false;
+				cc.Bounds = Rectangle.Empty;
+				cc.inside=true;
+                // Adding the control to the component container means it is disposed along with
+                // that container's other components.
+                if (this.Container != null)
+                {
+                    this.Container.Add(cc);
+                }
+                this.Controls.Add(cc);
+			}
+			else
+			{
+                // An existing control gets its item and owner bar only if no item has been
+                // recorded yet.
+                if (item.ContainerControl.lastItem == null)
+				{
+					item.ContainerControl.lastItem=item; 
+                    item.ContainerControl.outBar = this;
+				}
+			}
+		}
+        /// <summary>
+        /// Handles the OnLostFocus event
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void ContainerControl_OnLostFocus(object sender, EventArgs e)
+        {
+            // When focus leaves an embedded container, its item or group becomes the focused
+            // element of the bar again.
+            ExplorerBarContainerControl cc = sender as ExplorerBarContainerControl;
+            if (cc.Item != null)
+            {
+                FocusedItem = cc.Item;
+            }
+            else if (cc.Group != null)
+            {
+                FocusedGroup = cc.Group;
+            }
+            this.hb = true;
+        }
+        /// <summary>
+        /// Handles the OnGotFocus event
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void ContainerControl_OnGotFocus(object sender, EventArgs e)
+        {
+            ExplorerBarContainerControl cc = sender as ExplorerBarContainerControl;
+            if (cc.Item != null)
+            {
+                // FocusedItem is cleared only when the container that received focus belongs to
+                // it.
+                if (cc.Item == this.FocusedItem)
+                {
+                    FocusedItem = null;
+                }
+            }
+            else if (cc.Group != null)
+            {
+                if (jp == cc.lastGroup)
+                {
+                    FocusedGroup = null;
+                }
+            }
+        }
+        /// <summary>
+        /// Handles the focus the in/out for a specific group
+        /// </summary>
+        /// <param name="group"></param>
+        internal void AddContainer(ExplorerBarGroup group)
+        {
+            if (group.Container == false)
+            {
+                if (group.ContainerControl != null)
+                {
+                    group.ContainerControl.Dispose();
+                    group.ContainerControl = null;
+                }
+            }
+            else if (group.ContainerControl == null)
+            {
+                ExplorerBarContainerControl cc = new ExplorerBarContainerControl(this, group);
+                group.ContainerControl = cc;
+                cc.inside = false;
+                cc.Bounds = Rectangle.Empty;
+                cc.inside = true;
+                if (this.Container != null)
+                {
+                    this.Container.Add(cc);
+                }
+                this.Controls.Add(cc);
+            }
+            else
+            {
+                if (group.ContainerControl.lastGroup == null)
+                {
+                    group.ContainerControl.lastGroup = group;
+                    group.ContainerControl.outBar = this;
+                }
+            }
+            // Unlike the item overload, every path ends with a relayout, removal included.
+            ResetLayout();
+        }
+
+        /// <summary>
+        /// This functins it is used to select the previous item of a exlapolerbar when using the arrow keys
+        /// </summary>
+        /// <param name="includeGroups">If the group have to be included or not </param>
+        /// <returns></returns>
+        private bool OnBacktab(bool includeGroups)
+        {
+            // Moves backward in this order: earlier items in the same group, then that group's
+            // header, then each earlier visible, enabled group (its last focusable item if
+            // expanded, otherwise its header). With includeGroups the search wraps from the last
+            // group down to the current one. An item qualifies if it is of type Item or has a
+            // container, and is enabled and visible.
+            this.hb = true;
+            int itemindex = -1;
+            ExplorerBarGroup groupindex = null;
+            if (this.jo != null)
+            {
+                // The embedded container first gets the chance to move focus backward among its
+                // own controls. If it does, the bar focus is left unchanged. HostContainer must be
+                // a ContainerControl for this cast.
+                if (FocusedItem.ContainerControl != null)
+                {
+                    Control back = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    if (FocusedItem.ContainerControl.SelectNextControl(back, false, true, true, false))
+                        return false;
+                }
+                groupindex = jo.Group;
+                // When a header is focused, itemindex stays -1. No items of that group are tried,
+                // and the search goes straight to earlier groups.
+                itemindex = jo.Index - 1;
+            }
+            else if (this.jp != null)
+            {
+                groupindex = this.jp;
+
+                if (FocusedGroup.ContainerControl != null)
+                {
+                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    if(FocusedGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
+                        return false;
+                }
+            }
+            else
+                return false;
+
+            if (groupindex != null)
+            {
+                if (groupindex.Expanded == true)
+                {
+                    for (int i = itemindex; i >= 0; i--)
+                    {
+                        ExplorerBarItem it = groupindex.Items[i];
+                        if (it.ItemType == ExplorerBarItemType.Item || it.Container)
+                        {
+                            if (it.Enabled && it.Visible)
+                            {
+                                FocusedItem = it;
+                                return true;
+                            }
+                        }
+                    }
+                    // The group header is taken only when focus was on one of its items.
+                    if (jp == null)
+                    {
+                        FocusedGroup = groupindex;
+                        this.Focus();
+                        return true;
+                    }
+                }
+                for (int i = groupindex._Index - 1; i >= 0; i--)
+                {
+                    ExplorerBarGroup gr = this.Groups[i];
+                    if (gr.Visible && gr.Enabled)
+                    {
+                        if (gr.Expanded)
+                        {
+                            for (int il = gr.Items.Count - 1; il >= 0; il--)
+                            {
+                                ExplorerBarItem it = gr.Items[il];
+                                if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                                {
+                                    if (it.Enabled && it.Visible)
+                                    {
+                                        FocusedItem = it;
+                                        return true;
+                                    }
+                                }
+                            }
+                        }
+                        FocusedGroup = gr;
+                        this.Focus();
+                        return true;
+                    }
+                }
+                if (includeGroups)
+                {
+                    for (int i = Groups.Count - 1; i >= groupindex.Index; i--)
+                    {
+                        ExplorerBarGroup gr = this.Groups[i];
+                        if (gr.Visible && gr.Enabled)
+                        {
+                            if (gr.Expanded)
+                            {
+                                for (int il = gr.Items.Count - 1; il >= 0; il--)
+                                {
+                                    ExplorerBarItem it = gr.Items[il];
+                                    if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                                    {
+                                        if (it.Enabled && it.Visible)
+                                        {
+                                            FocusedItem = it;
+                                            return true;
+                                        }
+                                    }
+                                }
+                            }
+                            FocusedGroup = gr;
+                            this.Focus();
+                            return true;
+                        }
+                    }
+                }
+            }
+            return false;
+        }
+        /// <summary>
+        /// This functins it is used to select the next item of a exlapolerbar when using the arrow keys
+        /// </summary>
+        /// <param name="includeGroups">If the group have to be included or not </param>
+        /// <returns></returns>
+        private bool OnTab(bool includeGroups)
+        {
+            // Moves forward in this order: later items in the same group (all items when the
+            // header is focused, since itemindex starts at 0), then the header of the next
+            // visible, enabled group. With includeGroups the search wraps to the first such group
+            // before the current one.
+            int itemindex = 0;
+            ExplorerBarGroup groupindex = null;
+            this.hb = true;
+            if (this.jo != null)
+            {
+                if (FocusedItem.ContainerControl != null)
+                {
+                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    // Returns true when the embedded container moved focus among its own controls.
+                    if (FocusedItem.ContainerControl.SelectNextControl(old, true, true, true, false))
+                        return true;
+                }
+                groupindex = jo.Group;
+                itemindex = jo.Index + 1;
+            }
+            else if (this.jp != null)
+            {
+                groupindex = this.jp;
+                if (FocusedGroup.ContainerControl != null)
+                {
+                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    if (FocusedGroup.ContainerControl.SelectNextControl(old, true, true, true, false)) return true;
+                }
+            }
+            else
+                return false;
+
+            if (groupindex != null)
+            {
+                if (groupindex.Expanded == true)
+                {
+                    for (int i = itemindex; i < groupindex.Items.Count; i++)
+                    {
+                        ExplorerBarItem it = groupindex.Items[i];
+                        if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                        {
+                            if (it.Enabled && it.Visible)
+                            {
+                                FocusedItem = it;
+                                return true;
+                            }
+                        }
+                    }
+                }
+                // Only the next group's header is taken, never its items; they are reached from
+                // the header on the next press.
+                for (int i = groupindex._Index + 1; i < Groups.Count; i++)
+                {
+                    ExplorerBarGroup gr = this.Groups[i];
+                    if (gr.Visible && gr.Enabled)
+                    {
+                        FocusedGroup = gr;
+                        this.Focus();
+                        return true;
+                    }
+                }
+                if (includeGroups)
+                {
+                    for (int i = 0; i < groupindex.Index; i++)
+                    {
+                        ExplorerBarGroup gr = this.Groups[i];
+                        if (gr.Visible && gr.Enabled)
+                        {
+                            FocusedGroup = gr;
+                            this.Focus();
+                            return true;
+                        }
+                    }
+                }
+            }
+            return false;
+        }
+        /// <summary>
+        /// Overrides the IsInputKey
+        /// </summary>
+        /// <param name="keyData"></param>
+        /// <returns></returns>
+        protected override bool IsInputKey(System.Windows.Forms.Keys keyData)
+        {
+            // While a group header is focused, the arrow keys are not input keys. They reach
+            // ProcessDialogKey, where Up and Down move focus.
+            if (this.FocusedGroup != null)
+            {
+                switch (keyData)
+                {
+                    // for all the arrow keys makes false so that the message will go throught the message loop
+                    case Keys.Left:
+                    case Keys.Up:
+                    case Keys.Right:
+                    case Keys.Down:
+                        return false;
+                }
+            }
+            return base.IsInputKey(keyData);
+        }
+
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            base.OnKeyDown(e);
+            if (e.Handled) return;
+            // PageUp and PageDown move by LargeChange. Enter and Space raise ItemClick for a
+            // focused item, and toggle a focused group only when it is expandable, enabled and
+            // shows its caption.
+            switch (e.KeyData)
+            {
+                case Keys.PageUp:
+                    if (this.gs != null)
+                        if (this.gs.Visible)
+                            this.gs.Value -= this.gs.LargeChange;
+                    break;
+                case Keys.PageDown:
+                    if (this.gs != null)
+                        if (this.gs.Visible)
+                            this.gs.Value += this.gs.LargeChange;
+                    break;
+                case Keys.Enter:
+                case Keys.Space:
+                    if (this.jo != null)
+                    {
+                        ItemEventArgs ee = new ItemEventArgs(this.jo);
+                        this.OnItemClick(ee);
+                    }
+                    if (this.jp != null)
+                    {
+                        if (jp.Expandable && jp.Enabled &&
+                            jp.ShowGroupCaption)
+                        {
+                            jp.Expanded = !jp.Expanded;
+                        }
+                    }
+                    break;
+                default:
+                    break;
+            }
+        }
+
+        /// <summary>
+        /// Get active control recursively
+        /// </summary>
+        /// <param name="current">The current control</param>
+        /// <returns></returns>
+        private Control GetActiveControl(Control current)
+        {
+            Control ret = current;
+            // Descends nested container controls to the innermost active one. It stops at the
+            // first container with no active control, and returns current itself when current has
+            // none.
+            while (ret is IContainerControl)
+            {
+                if (((IContainerControl)ret).ActiveControl == null)break;
+                ret = ((IContainerControl)ret).ActiveControl;
+            }
+            return ret;
+        }
+        /// <summary>
+        /// Overriden protected ProcessDialogKey: Navigate between explorerbar items using ArrowKeys as well as Tab key
+        /// </summary>
+        /// <param name="keyData"></param>
+        /// <returns></returns>
+        protected override bool ProcessDialogKey(System.Windows.Forms.Keys keyData)
+        {
+            // ContainsFocus is also true when focus is inside an embedded container control.
+            if (base.ContainsFocus)
+            {
+                switch (keyData)
+                {
+                    // Tab and Shift+Tab do not wrap, so at either end focus leaves the bar through
+                    // base processing. Up and Down wrap around the groups.
+                    case Keys.Tab | Keys.Shift:
+                        if (this.OnBacktab(false))
+                            return true;
+                        break;
+                    case Keys.Tab:
+                        if (this.OnTab(false))
+                            return true;
+                        break;
+                    case Keys.Up:
+                        if (this.OnBacktab(true))
+                            return true;
+                        break;
+                    case Keys.Down:
+                        if (this.OnTab(true))
+                            return true;
+                        break;
+                    case Keys.Enter:
+                    case Keys.Space:
+                        // The header is toggled here only when the bar itself has focus and no
+                        // item is focused.
+                        if (this.jp != null &&
+                            this.jo == null &&
+                            this.Focused)
+                        {
+                            jp.Expanded = !jp.Expanded;
+                            return true;
+                        }
+                        break;
+                }
+            }
+            return base.ProcessDialogKey(keyData);
+        }
+	}
+}

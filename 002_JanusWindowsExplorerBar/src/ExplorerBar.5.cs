@@ -1,0 +1,1227 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Drawing.Drawing2D;
+using System.Windows.Forms;
+using System.Drawing.Text;
+using Janus.Windows.ExplorerBar.Design;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+namespace Janus.Windows.ExplorerBar
+{	
+	public partial class ExplorerBar: Control,ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	{
+		private void AnimateChangeGroup(ExplorerBarGroup group)
+		{
+			// Resets the pacing that ElapsedTime uses, so each animation starts with a 50 ms frame
+			// and speeds up from there.
+			jb = 50;
+			ja = true;
+			long t1 = DateTime.Now.Ticks;
+			ExplorerBarFormatStyle style = StyleSheet;
+			SetStyles();
+			Bitmap imgGroup=null;
+			bool muestrc = false;
+			Rectangle clientRectangle;
+			if (it != 1)
+				clientRectangle = new Rectangle( group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, hh.Bottom + group.CalcClientRectangle().Height );
+			else
+				clientRectangle = new Rectangle( hh.Left, group.SelectClientRectangle().Bottom, hh.Width, hh.Bottom + group.CalcClientRectangle().Height );
+
+			Region clientRegion = new Region( clientRectangle );
+			Graphics gImage=null;
+			Graphics gImgComplete=null;
+			Bitmap imgComplete = null;
+			Rectangle actualTotalRect = hh;
+            Brush bg = null;
+			Graphics gtb = this.CreateGraphics();
+			Graphics gb = this.CreateGraphics();
+			// Frames painted through gb stay inside hh.
+			gb.Clip = new Region( hh);
+			
+			EmptyCache();
+			bool shouldStop = true;
+			int dlargo = 0;
+            // iy is built lazily from the first three images of hk, so hk must hold at least three
+            // images whenever jl is set or the background is themed.
+            if (this.jl && this.iy == null)
+            {
+                this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+            }
+			ExplorerBarFormatStyle fs;
+			ExplorerBarFormatStyle hfs;
+			// Header style layering: StyleSheet, then the special or normal group style, then the
+			// focus header style on top.
+			if (group.SpecialGroup)
+			{
+				fs = style.Extend(this.hx);
+				hfs = fs.Extend(this.ii);
+			}
+			else
+			{
+				fs = style.Extend(this.hw);
+				hfs = fs.Extend(this.ih);
+			}
+			if (this.IsThemedArea(ThemedArea.Background) && this.iy == null)
+				this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+			// The group has just been collapsed, so the closing animation plays here. The else
+			// branch plays the opening one.
+			if(!group.Expanded)
+			{
+				// _collapsed stays true from here until the last frame of the loop below.
+				group._collapsed = true;
+				this.DrawGroupHeader( gtb, group, true, hfs, true );
+				
+				if(group.ShowCloseButton)
+					this.DrawCloseButton(gtb,group,hfs);
+
+				Region tmpRegion = new Region( clientRectangle );
+
+
+				// Returns before any bitmap is allocated only when both sides of hh are
+				// non-positive. _collapsed is reset first so the group is not left marked.
+				if (hh.Width <= 0 && hh.Height <= 0)
+				{
+					group._collapsed = false;
+					return;
+				}
+				imgGroup = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Height, gtb);
+				imgComplete = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Height, gtb);
+				gImage = Graphics.FromImage(imgGroup);
+				gImgComplete = Graphics.FromImage(imgComplete);
+				Rectangle tmpRectComplete = new Rectangle(0,0, hh.Width, hh.Bottom + group.CalcClientRectangle().Height );
+				this.RenderBackground(gImgComplete, hh);
+				bg = new SolidBrush(Color.Transparent);
+				gImage.FillRectangle( bg, hh );
+				bg.Dispose();
+				bg= null;
+				gImage.Clip = tmpRegion;
+				this.DrawControlBackground( gImage, tmpRectComplete );
+                this.DrawControlBackground(gImgComplete, tmpRectComplete);
+			
+				// Fade effect
+				if( this.jd == Janus.Windows.ExplorerBar.Effect.Fade)
+				{
+                    this.FadeOut(gImage, group.CalcClientRectangle(), 190);
+				}
+
+				gtb.Clip = clientRegion;
+		
+				gImgComplete.Clip = clientRegion;
+
+				Rectangle tmpRect = new Rectangle( this.ClientRectangle.Left, (int)(group.SelectClientRectangle().Bottom), ClientRectangle.Width, imgGroup.Height);
+			
+		
+				// Collapse: each frame moves the group image up 15 px. The loop ends on the frame
+				// where dlargo + 15 reaches the client height. For a 100 px body that is the
+				// seventh frame (dlargo 90). A zero-height body still draws one frame.
+				while(shouldStop)
+				{
+                    if (ElapsedTime(t1))
+					{
+						t1 = DateTime.Now.Ticks;
+						tmpRect.Y = tmpRect.Y - 15;
+						if(dlargo + 15 >= group.CalcClientRectangle().Height)
+						{
+							group._collapsed = false;
+							// The last frame snaps to the header bottom minus the client height
+							// plus 1, instead of taking another 15 px step past it.
+							tmpRect.Y = (int)(group.SelectClientRectangle().Bottom - group.CalcClientRectangle().Height + 1);
+						
+							shouldStop = false;
+						}
+						dlargo += 15;
+						// Each frame repaints the background into the off-screen bitmap and draws
+						// the sliding group image over it. The whole frame then goes to gb in one
+						// call, so no half-drawn frame reaches the screen.
+						this.RenderBackground( gImgComplete, actualTotalRect);
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.SelectClientRectangle().Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						gb.DrawImageUnscaled(imgComplete,0,0);
+					}
+				}
+				// hh loses the group's client height after the animation, here and in the expand
+				// branch.
+				this.hh.Height -= group.CalcClientRectangle().Height;
+				group._collapsed = false;
+				// ja is cleared before the relayout and repaint that follow the animation.
+				ja = false;
+				RecalcLayout(gtb, style);
+				Invalidate(true);
+				Update();
+				tmpRegion.Dispose();
+				tmpRegion = null;
+			}
+			else
+			{
+				// RecalcLayout for the expanded group can change gs.Visible. If it turns on, it is
+				// kept hidden while the frames are drawn. After the loop it is restored and a full
+				// relayout replaces the plain invalidate.
+				bool vislargeIL = gs.Visible;
+				RecalcLayout(gtb,style);
+				bool nvislargeIL = gs.Visible;
+				if( nvislargeIL != vislargeIL)
+				{
+					if(nvislargeIL)
+					{
+						gs.Visible = false;
+						ho = true;
+						muestrc = true;
+					}
+				}
+			
+				this.DrawGroupHeader( gtb, group, true, hfs, false );
+				if(group.ShowCloseButton)
+					this.DrawCloseButton(gtb,group,hfs);
+
+
+				if (it == 1)
+					clientRectangle = new Rectangle(0, group.SelectClientRectangle().Bottom, this.ClientRectangle.Width, hh.Height + group.CalcClientRectangle().Bottom);
+				else
+					clientRectangle = new Rectangle(group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, hh.Height + group.CalcClientRectangle().Bottom);
+				Region tmpRegion = new Region(clientRectangle);
+
+				if (hh.Width <= 0 && hh.Height <= 0)
+					return;
+
+				// Expand: the image starts one client height above the header bottom and slides
+				// down 15 px per frame. The last frame snaps to imgstarty plus the client height.
+				int imgstarty = group.SelectClientRectangle().Bottom - group.CalcClientRectangle().Height;
+
+				imgGroup = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Bottom, gtb);
+				gImage = Graphics.FromImage( imgGroup);
+
+				imgComplete = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Bottom, gtb );
+				gImgComplete=Graphics.FromImage(imgComplete);
+
+				Rectangle tmpRectComplete = new Rectangle(0,0, ClientRectangle.Width, hh.Height + group.CalcClientRectangle().Bottom);
+
+				gImage.Clip = tmpRegion;
+				bg = new SolidBrush(Color.Transparent);
+				gImage.FillRectangle(bg,tmpRectComplete);
+                this.DrawControlBackground(gImage, tmpRectComplete);
+                this.DrawControlBackground(gImgComplete, tmpRectComplete);
+				bg.Dispose();
+				bg = null;
+
+				// Fade effect
+				if( this.jd == Janus.Windows.ExplorerBar.Effect.Fade)
+				{
+                    this.FadeOut(gImage, group.CalcClientRectangle(), 190);
+				}
+				
+				gtb.Clip = clientRegion;
+			
+				gImgComplete.Clip = clientRegion;
+				
+				Rectangle tmpRect = new Rectangle( ClientRectangle.Left, imgstarty, ClientRectangle.Width, imgGroup.Height );
+		
+			
+				while(shouldStop)
+				{
+                    if (ElapsedTime(t1))
+					{
+						t1 = DateTime.Now.Ticks;
+						tmpRect.Y = tmpRect.Y + 15;
+						if(dlargo + 15 >= group.CalcClientRectangle().Height)
+						{
+							tmpRect.Y  = (int)(imgstarty + group.CalcClientRectangle().Height);
+							shouldStop = false;
+						}
+						dlargo += 15;
+						this.RenderBackground(gImgComplete, actualTotalRect);
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.SelectClientRectangle().Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						gb.DrawImageUnscaled(imgComplete,0,0);
+					}
+				}
+				ja = false;
+				// Puts back the visibility that the relayout computed before the animation.
+				gs.Visible = nvislargeIL;
+				this.hh.Height -= group.CalcClientRectangle().Height;
+				if(muestrc)
+					RecalcLayout(true);
+				else
+					this.Invalidate(true);
+
+				Update();
+				tmpRegion.Dispose();
+				tmpRegion = null;
+			}
+
+			clientRegion.Dispose();
+			clientRegion = null;
+
+			if (imgGroup != null)
+			{
+				imgGroup.Dispose();
+				imgGroup = null;
+			}
+			if(gImage != null)
+			{
+				gImage.Dispose();
+				gImage = null;
+			}
+			if(gtb != null)
+			{
+				gtb.Dispose();
+				gtb = null;
+			}
+            // A temporary style is disposed only when Extend gave an object distinct from the
+            // style it was built on.
+            if (hfs != fs)
+                hfs.DisposeTempStyle();
+            if (fs != style)
+                fs.DisposeTempStyle();
+		}
+
+        /// <summary>
+        /// Paces the animation frames. A tick is 100 ns, so jb * 10000 ticks is jb milliseconds.
+        /// Each frame that fires cuts the next wait by 5 ms: starting from 50 the waits are 50, 45,
+        /// 40 … 5 ms. From the eleventh frame on, jb is zero or negative and every call returns
+        /// true.
+        /// </summary>
+        internal bool ElapsedTime(long tempTime)
+		{
+			long elapsed = DateTime.Now.Ticks - tempTime;
+			if(elapsed >= this.jb * 10000L)
+			{
+				jb -= 5;
+				return true;
+			}
+			else
+			{
+				return false;
+			}
+		}
+		[DefaultValue(true), 
+		Description("Indicates whether a border is drawn around a group.")]
+		public bool ShowGroupBorder
+		{
+			get
+			{
+				return jc;
+			}
+			set
+			{
+				// Only a real change repaints. ip picks between a full relayout and a plain
+				// invalidate.
+				if(this.jc != value)
+				{
+					this.jc = value;
+					if(ip)
+					{
+						RecalcLayout(true);
+					}
+					else
+					{
+						Invalidate(true);
+					}
+				}
+			}
+		}
+		[DefaultValue(Janus.Windows.ExplorerBar.Effect.Fade), 
+		Description("Indicates which effect to use when groups are expanded/collapsed.")]
+		public Effect Effect
+		{
+			get
+			{
+				return jd;
+			}
+			set
+			{
+				// No repaint here; the new effect applies from the next expand or collapse.
+				jd = value;
+			}
+		}
+
+		
+		
+		[Description("Specifies the default image list index value of the image displayed in the items."),
+		DefaultValue(-1)]
+		public int DefaultItemImageIndex
+		{
+			get
+			{
+				return this.je;
+			}
+			set
+			{
+				// A change forces relayout because button items with no usable index of their own
+				// fall back to this one.
+				if(this.je != value)
+				{
+					this.je = value;
+					RecalcLayout(true);
+				}
+			}
+		}
+		
+		[DefaultValue(-1), 
+		Description("Specifies the default image list index value of the image displayed in the groups.")]
+		public int DefaultGroupImageIndex
+		{
+			get
+			{
+				return this.jf;
+			}
+			set
+			{
+				if(this.jf != value)
+				{
+					this.jf = value;
+					RecalcLayout(true);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Returns the image-list index for a button item, or -1. Disabled index first, when the
+		/// item, its group or the control is disabled. Then the selected index when the item is id,
+		/// then the focus index when it is focused. After those comes ImageIndex, then the default
+		/// je. An index outside hu is skipped and the next choice is tried. Items with their own
+		/// Image or Icon always get -1, so DrawItem draws those directly.
+		/// </summary>
+		private int SelectImageIndexListLarge(ExplorerBarItem exbi)
+		{
+			if(exbi.ItemType == ItemType.Button)
+			{
+                if (exbi.Image == null && exbi.Icon == null)
+				{
+					try
+					{
+						if(hu != null)
+						{
+							if(!exbi.Enabled || !Enabled || !exbi.Group.Enabled )
+							{
+								if(exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < hu.Images.Count)
+									return exbi.ImageDisabledIndex;
+							}
+							else if( exbi == id)
+							{
+								if(exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex <hu.Images.Count )
+									return exbi.ImageSelectedIndex;
+							}
+							else if(exbi._state == ItemState.Focus ||exbi._state == ItemState.SelectedFocus)
+							{
+								if(exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < hu.Images.Count )
+									return exbi.ImageFocusIndex;
+							}
+							if(exbi.ImageIndex >=0 && exbi.ImageIndex < hu.Images.Count)
+								return exbi.ImageIndex;
+							if(this.je >=0 && this.je < hu.Images.Count)
+								return this.je;
+						}
+
+					}
+					catch
+					{
+						return -1;
+					}
+				}		
+			}
+			return -1;
+		}
+        /// <summary>
+        /// Uses the same order as SelectImageIndexListLarge, except that the item's own Image wins
+        /// over every list index. An exception during the lookup yields null.
+        /// </summary>
+        private Image SelectImage(ExplorerBarItem exbi)
+        {
+            if (exbi.ItemType == ItemType.Button)
+            {
+                if (exbi.Image != null)
+                {
+                    return exbi.Image;
+                }
+                else
+                {
+                    try
+                    {
+                        if (hu != null)
+                        {
+                            if (!exbi.Enabled || !Enabled || !exbi.Group.Enabled)
+                            {
+                                if (exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < hu.Images.Count)
+                                    return hu.Images[exbi.ImageDisabledIndex];
+                            }
+                            else if (exbi == id)
+                            {
+                                if (exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex < hu.Images.Count)
+                                    return hu.Images[exbi.ImageSelectedIndex];
+                            }
+                            else if (exbi._state == ItemState.Focus || exbi._state == ItemState.SelectedFocus)
+                            {
+                                if (exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < hu.Images.Count)
+                                    return hu.Images[exbi.ImageFocusIndex];
+                            }
+
+                            if (exbi.ImageIndex >= 0 && exbi.ImageIndex < hu.Images.Count)
+                                return hu.Images[exbi.ImageIndex];
+                            if (this.je >= 0 && this.je < hu.Images.Count)
+                                return hu.Images[this.je];
+                        }
+
+                    }
+                    catch
+                    {
+                        return null;
+                    }
+                }
+            }
+            return null;
+        }
+		
+		[DefaultValue(ForegroundThemeStyle.None), 
+		Description("Determines which predefined foreground is as the default used to draw an area when using themes.")]
+		public ForegroundThemeStyle DefaultForegroundThemeStlye
+		{
+			get
+			{
+				return jg;
+			}
+			set
+			{
+				// None is refused because jg is what DrawItem puts in place of a None foreground
+				// style. Assigning the current value does nothing and never throws.
+				if(jg != value)
+				{
+					if(value == ForegroundThemeStyle.None)
+						throw new ArgumentException();
+					jg = value;
+					Invalidate(true);
+				}
+			}
+		}
+        /// <summary>
+        /// Draws header or item text in theme colours. Themed item text uses the status text colour
+        /// under Office2003 and the normal or selected item colour otherwise. When
+        /// shouldRenderThemedText is false it falls back to opaque plain text. Any other foreground
+        /// style draws nothing.
+        /// </summary>
+        void DrawGroupText(Graphics dc, string txt, Font font, ForegroundThemeStyle foregroundThemeStlye, System.Drawing.Rectangle rectText, ExplorerArea area, StringFormat stringFormat, bool selected, bool shouldRenderThemedText)
+        {
+            Brush _BrushText = null;
+            VisualStyle visualStyle = this.GetVisualStyle(area);
+            switch (foregroundThemeStlye)
+            {
+                case ForegroundThemeStyle.GroupHeader:
+                    this.iy.DibujarTexto(dc, font, txt, visualStyle, false, rectText, stringFormat, selected, shouldRenderThemedText);
+                    break;
+                case ForegroundThemeStyle.SpecialGroupHeader:
+                    this.iy.DibujarTexto(dc, font, txt, visualStyle, true, rectText, stringFormat, selected, shouldRenderThemedText);
+                    break;
+                case ForegroundThemeStyle.Item:
+                    if (shouldRenderThemedText)
+                    {
+                        if (visualStyle == VisualStyle.Office2003)
+                        {
+                             _BrushText = new SolidBrush(this.iy.GradientStatusTextColor);
+                        }
+                        else
+                        {
+                            _BrushText = this.iy.GetItemColor(selected);
+                        }
+                        if (_BrushText != null)
+                        {
+                            dc.DrawString(txt, font, _BrushText, rectText, stringFormat);
+                        }
+                    }
+                    else
+                    {
+						this.PaintText( dc, Janus.Windows.ExplorerBar.AlphaMode.Opaque, txt, font, stringFormat,rectText, true);
+                    }
+                    break;
+            }
+            // Whatever brush the Item case obtained is released once the text is drawn.
+            if (_BrushText != null)
+            {
+                _BrushText.Dispose();
+                _BrushText = null;
+            }
+        }
+        /// <summary>
+        /// An area set to Default, or an area with no case here, takes the control-wide
+        /// VisualStyle.
+        /// </summary>
+        private VisualStyle GetVisualStyle(ExplorerArea area)
+        {
+            VisualStyle visualStyle = VisualStyle.Default;
+            switch (area)
+            {
+                case ExplorerArea.Background:
+                    visualStyle = this.VisualStyleAreas.BackgroundStyle;
+                    break;
+                case ExplorerArea.GroupHeader:
+                    visualStyle = VisualStyleAreas.GroupHeaderStyle;
+                    break;
+                case ExplorerArea.Items:
+                    visualStyle = VisualStyleAreas.ItemsStyle;
+                    break;
+                case ExplorerArea.Border:
+                    visualStyle = VisualStyleAreas.BorderStyle;
+                    break;
+                case ExplorerArea.HoverItem:
+                    visualStyle = VisualStyleAreas.HoverItemStyle;
+                    break;
+                case ExplorerArea.SelectedItem:
+                    visualStyle = VisualStyleAreas.SelectedItemStyle;
+                    break;
+            }
+            if (visualStyle == VisualStyle.Default)
+                visualStyle = this.VisualStyle;
+            return visualStyle;
+        }
+        internal void DrawControlBackground(Graphics dc, BackgroundThemeStyle themeStyle, Rectangle rectGradient, Rectangle rectFill, ExplorerArea area, bool selected, bool focused, bool enabled, bool ctrlPressed)
+        {
+            VisualStyle visualStyle = this.GetVisualStyle(area);
+            // An empty fill rectangle draws nothing. rectGradient only sets the gradient's extent:
+            // callers pass the group body there and the item as rectFill.
+            if (rectFill.Width <= 0 || rectFill.Height <= 0)
+                return;
+            switch (themeStyle)
+            {
+                case BackgroundThemeStyle.ControlBackground:
+                    ((ImageGradients)this.iy).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
+                    break;
+                case BackgroundThemeStyle.Items:
+                    ((ImageGradients)this.iy).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
+                    break;
+                case BackgroundThemeStyle.GroupHeader:
+                case BackgroundThemeStyle.SpecialGroupHeader:
+                    HeaderRoundCorners hrc = this.hd;
+                    // Default corners depend on the visual style: left only under Office2003, both
+                    // sides otherwise.
+                    if (hd == HeaderRoundCorners.Default)
+                    {
+                        if (visualStyle == VisualStyle.Office2003)
+                            hrc = HeaderRoundCorners.Left;
+                        else
+                            hrc = HeaderRoundCorners.Both;
+                    }
+
+                    if (themeStyle == BackgroundThemeStyle.SpecialGroupHeader)
+                    {
+                        ((ImageGradients)this.iy).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
+                    }
+                    else
+                       ((ImageGradients)this.iy).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
+                    break;
+                
+                case BackgroundThemeStyle.GroupHeaderInverted:
+                    ((ImageGradients)this.iy).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
+                    break;
+            }
+        }
+		private void DrawItem( Graphics dc, ExplorerBarItem exbi, 
+            Rectangle rect, ExplorerBarFormatStyle stl, bool selected )
+		{
+			Rectangle rctImage= Rectangle.Empty;
+			StringFormat stringFormat = new StringFormat();
+			if(ic)
+				stringFormat.HotkeyPrefix = HotkeyPrefix.Show;
+			
+            // Keeps 1 px clear on each side of the item. Text starts 2 px further in, plus the
+            // item's indent.
+            rect.Inflate(-1, 0);
+            
+            Rectangle rectText = rect;
+            Rectangle rectImage = rect;
+
+            rectText.X +=2;
+            rectText.Width-=2;
+		   
+			if(exbi.Indent!=0)
+			{
+				rectText.X +=exbi.Indent;
+				rectText.Width -= exbi.Indent;
+			}
+
+			int iw=0;
+			int ih=0;
+			Size size = Size.Empty;
+            
+
+			bool hov=false;
+			bool fcs=false;
+
+			bool themeArea = IsThemedArea(ThemedArea.Items);
+			
+			ExplorerBarFormatStyle itemStyle = stl;
+
+			Image smIm = this.SelectImage(exbi);
+
+            TriState textUnderline = stl.FontUnderline;
+
+            bool enabled = exbi.Enabled && this.Enabled && exbi.Group.Enabled;	
+			int endImagePosition = 0;
+			int xImgPos = rect.X;
+
+            Alignment actualTextAlign = GetAlignment(exbi.TextAlignment);
+            Alignment actualImageAlign = GetAlignment(exbi.ImageAlignment);
+
+            if (exbi.ItemType == ItemType.Button)
+			{
+				if ((smIm != null)|| (exbi.Icon != null))
+				{
+					size = CalculateItemImageSize(exbi);
+					
+					
+					// iw holds the image height and ih its width.
+					iw = size.Height;
+					ih = size.Width;
+					int actualIPos = 0;
+					// The image is centred vertically when the row is taller than it, otherwise
+					// bottom-aligned 2 px above the row bottom. Example: row top 100, height 24,
+					// image 16 gives y = 104.
+					if(rect.Height > iw)
+					{
+						actualIPos = (rect.Height - iw) / 2 + rect.Top;
+					}
+					else
+					{
+						actualIPos = rect.Bottom - 2 - iw;
+					}
+
+                    if (actualImageAlign == Alignment.Near)
+                    {
+                        // A near image sits 5 px in after the indent. Near text then starts 4 px
+                        // right of it and gives up the image width plus 9 px.
+                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, ih, iw);
+                        if (actualTextAlign == Alignment.Near)
+						{
+							rectText.X = rctImage.Right + 4;
+							rectText.Width -= rctImage.Width + 9;
+						}
+						
+						
+                    }
+                    else if (actualImageAlign == Alignment.Far)
+                    {
+                        // A far image sits 5 px from the right edge. Only far-aligned text gives
+                        // up room for it.
+                        rctImage = new Rectangle(rect.Right - ih - 5, actualIPos, ih, iw);
+                        if (actualTextAlign == Alignment.Far)
+                        {
+                            rectText.Width -= rctImage.Width + 9;
+                        }
+                    }
+                    else
+                    {
+                        int xCent = rect.Left + exbi.Indent + (rect.Width - ih) / 2;
+                        rctImage = new Rectangle(xCent, actualIPos, ih, iw);
+
+                    }
+					xImgPos = rctImage.Left;
+					endImagePosition = rctImage.Right;
+				}
+				if (enabled)
+				{
+					// Hover style is ig over stl. Themed item text is underlined on hover when the
+					// hover area is not Office2003 and the style explicitly has no underline.
+					if (exbi._state == ItemState.Focus)
+					{
+						itemStyle = stl.Extend(ig);
+						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
+							itemStyle.ForegroundThemeStyle = jg;
+						if (themeArea && itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.Item && this.GetVisualStyle(ExplorerArea.HoverItem) != VisualStyle.Office2003 && itemStyle.FontUnderline == TriState.False)
+						{
+							itemStyle.FontUnderline = TriState.True;
+						}
+						hov = true;
+					}
+					// The selected or focused style is built from stl again, so it replaces the
+					// hover style instead of layering on it.
+					if((ie && id == exbi) || (ia == exbi && exbi._state == ItemState.Focus))
+					{
+						itemStyle = stl.Extend(hz);
+						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
+							itemStyle.ForegroundThemeStyle = jg;
+						fcs = true;
+					}
+				}
+			}
+		
+	
+			// A style with no foreground theme falls back to jg.
+			if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
+				itemStyle.ForegroundThemeStyle = jg;
+
+			if(!themeArea)
+			{
+				Rectangle tmpRect = rect;
+				VisualStyle vst = this.GetVisualStyle(ExplorerArea.Items);
+				// Under Office2003 the brush spans the whole group body so adjacent items share
+				// one continuous gradient. The fill still covers only this item.
+				if (vst == VisualStyle.Office2003)
+					tmpRect = exbi.Group.CalcClientRectangle();
+				if(itemStyle.GetBrush(rect)!=null)
+				{
+					dc.FillRectangle( itemStyle.GetBrush(tmpRect), rect);
+					
+					if((hov || fcs) && this.GetVisualStyle(ExplorerArea.HoverItem) == VisualStyle.Office2003 )
+					{
+						JNSL.DrawRectangle(dc, SystemPens.Highlight, rect);
+					}
+				}
+			
+			}
+			else
+			{
+                Rectangle rectBg = rect;
+                // Themed Items backgrounds likewise take their gradient from the group body.
+                if (itemStyle.BackgroundThemeStyle == BackgroundThemeStyle.Items)
+                {
+                    rectBg = exbi.Group.CalcClientRectangle();
+                }
+                this.DrawControlBackground(dc, itemStyle.BackgroundThemeStyle, rectBg, rect, ExplorerArea.Items, hov, fcs, enabled,false );				
+			}
+			if(exbi.Icon!=null && exbi.ItemType == ItemType.Button)
+			{
+                if (enabled)
+                {
+                    dc.DrawIcon(exbi.Icon, rctImage);
+                }
+                else
+                {
+                    // A disabled icon is turned into a bitmap of the image rectangle's size and
+                    // greyed against the style's back colour.
+                    Bitmap ico = new Bitmap( exbi.Icon.ToBitmap(), rctImage.Size);
+                    ControlPaint.DrawImageDisabled( dc, ico, rctImage.X, rctImage.Y, itemStyle.BackColor);
+                    ico.Dispose();
+                    ico = null;
+                }
+			}
+			else if(smIm!=null)
+			{
+                if (enabled)
+                {
+                    // Enabled list images are drawn by hu at the target size; images the item owns
+                    // are drawn directly.
+                    int sIndex = SelectImageIndexListLarge(exbi);
+                    if (sIndex >= 0 && hu != null && sIndex < hu.Images.Count)
+                    {
+                        this.hu.Draw(dc, rctImage.X, rctImage.Y, rctImage.Width, rctImage.Height, sIndex);
+                    }
+                    else
+                        dc.DrawImage(smIm, rctImage);
+                }
+                else
+                {
+                    Bitmap imgd=new Bitmap( smIm, rctImage.Size);
+			
+					System.Windows.Forms.ControlPaint.DrawImageDisabled(dc, imgd, rctImage.X, rctImage.Y, itemStyle.BackColor);
+			
+					imgd.Dispose();
+					imgd=null;
+                }
+			}
+			if(actualTextAlign == Alignment.Near)
+				stringFormat.Alignment = StringAlignment.Near;
+			else if(actualTextAlign == Alignment.Far)
+			{
+				stringFormat.Alignment=StringAlignment.Far;
+				// For far and centred text, the focus rectangle is later stretched to the item's
+				// right edge.
+				endImagePosition = rect.Right;
+			}
+			else
+			{
+				stringFormat.Alignment=StringAlignment.Center;
+				endImagePosition = rect.Right;
+			}
+			
+			stringFormat.LineAlignment=StringAlignment.Center;
+
+            Font drawFont = itemStyle.GetFont(Font);
+
+			stringFormat.Trimming = StringTrimming.EllipsisCharacter;
+			stringFormat.FormatFlags = stringFormat.FormatFlags|StringFormatFlags.LineLimit;
+			stringFormat.FormatFlags = stringFormat.FormatFlags|StringFormatFlags.FitBlackBox;
+			// Tab stops fall every four times the font size. An 8.25 pt font gives stops every 33
+			// units.
+			int desTabs=(int)(drawFont.Size*4);
+			stringFormat.SetTabStops(0.0f, new float[]{ desTabs});	
+
+			if(exbi.WordWrap == false)
+			{
+				stringFormat.FormatFlags = stringFormat.FormatFlags|StringFormatFlags.NoWrap;
+			}
+
+			// Text is drawn only when the caller passes selected as true. DrawSurfaceArea passes
+			// false, so there only the background, image and separator are painted.
+			if(exbi.ItemType != ItemType.Separator)
+			{	
+				if(selected)
+				{
+					if(enabled)
+					{
+						Brush fbColor = null;
+						if(!themeArea || itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
+						{
+							fbColor = itemStyle.GetForeColorBrush();
+							if (fbColor != null)
+							{
+								dc.DrawString(exbi.Text, drawFont, fbColor, rectText, stringFormat);
+							}
+						}
+						else
+						{
+							// Description items use the group header text colours.
+							if(exbi.ItemType == ItemType.Description)
+							{
+								DrawGroupText(dc,exbi.Text,drawFont, ForegroundThemeStyle.GroupHeader,rectText, ExplorerArea.Items, stringFormat, hov, true );
+							}
+							else
+							{
+								DrawGroupText(dc,exbi.Text,drawFont, itemStyle.ForegroundThemeStyle,rectText, ExplorerArea.Items, stringFormat, hov, true );
+							}
+						}
+						// A dashed focus rectangle goes around jo's text, only when the control
+						// contains focus and hb is set. Its width is the measured text plus the
+						// gap from the item's left edge to the text. Centred text uses the full
+						// item bounds.
+						if (this.ShowFocusRectangle && this.ContainsFocus && exbi == jo && hb)
+						{
+							Pen pen = new Pen(SystemColors.ControlText);
+							int strw = (int)dc.MeasureString(exbi.Text, drawFont, 0, stringFormat).Width;
+							Rectangle tmpDrawRect = exbi.Bounds;
+							tmpDrawRect.Width = strw + (rectText.Left - exbi.Bounds.Left);
+							tmpDrawRect.X = xImgPos;
+							if (actualTextAlign == Alignment.Near)
+							{
+								tmpDrawRect.X = rect.X + 2;
+							}
+							else if (actualTextAlign == Alignment.Far)
+							{
+								int xalign = rectText.Right - strw;
+								if (xalign < tmpDrawRect.X)
+									tmpDrawRect.X = xalign;
+							}
+							else
+								tmpDrawRect = exbi.Bounds;
+
+							// Widens the rectangle to endImagePosition when that lies further
+							// right.
+							if (endImagePosition > tmpDrawRect.Right)
+								tmpDrawRect.Width = endImagePosition - tmpDrawRect.Left;
+
+							tmpDrawRect.Inflate(-1, -1);
+							pen.DashStyle = DashStyle.Dash;
+							JNSL.DrawRectangle(dc, pen, tmpDrawRect);
+							pen.Dispose();
+							pen = null;
+
+						}
+					}
+					else
+					{
+						// Disabled text is shifted 1 px right and down.
+						rectText.Offset(1,1);
+						if(!themeArea || itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
+							this.PaintText( dc, itemStyle.ForeColorAlphaMode, exbi.Text, drawFont, stringFormat, rectText, true);
+						else
+							DrawGroupText(dc,exbi.Text,drawFont, itemStyle.ForegroundThemeStyle, rectText, ExplorerArea.Items, stringFormat, hov, false );		
+					}
+				}
+			}
+
+			// A separator draws a line only under Office2003: across the vertical middle, 8 px in
+			// from each side.
+			if(exbi.ItemType == ItemType.Separator && this.GetVisualStyle(ExplorerArea.Items) == VisualStyle.Office2003)
+			{
+				int xst = exbi.Bounds.Left + 8;
+				int yst = exbi.Bounds.Top + (exbi.Bounds.Height / 2);
+				dc.DrawLine(SystemPens.ControlLightLight, xst, yst, xst + exbi.Bounds.Width - 16, yst);
+			}
+            
+            
+			// itemStyle can be stl itself, so the underline taken on entry is written back before
+			// the temporary style is released.
+			itemStyle.FontUnderline = textUnderline;
+			itemStyle.DisposeTempStyle();
+			stringFormat.Dispose();
+            stringFormat = null;
+		}
+        internal void RenderBackgroundSurface(DrawExplorerBarAreaEventArgs e)
+        {
+            this.OnDrawExplorerBarArea(e);
+        }
+		/// <summary>
+		/// Builds the effective style for an area. Headers: StyleSheet, then hx or hw, then the
+		/// group's FormatStyle. ii or ih goes on top when the group is focused and both it and the
+		/// control are enabled. Items: StyleSheet, hy, the group's ItemsFormatStyle, the item's
+		/// FormatStyle, then ig when focused and enabled. o must be an ExplorerBarItem for Items
+		/// and an ExplorerBarGroup for any other area, or the cast throws.
+		/// </summary>
+		private ExplorerBarFormatStyle GetRenderStyle(ExplorerArea ss, object o)
+		{
+			ExplorerBarFormatStyle fsLocal = StyleSheet;
+
+            if (ss == ExplorerArea.GroupHeader)
+			{
+				ExplorerBarGroup grp = (ExplorerBarGroup)o;
+                ExplorerBarFormatStyle _specialFstyle2 = null;
+				if(grp.SpecialGroup)
+				{
+					_specialFstyle2 = fsLocal.Extend(hx);
+				}
+				else
+				{
+					_specialFstyle2 = fsLocal.Extend(hw); 
+				}
+
+				ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(grp.FormatStyle);
+				bool focused = base.Enabled && grp.Enabled;
+
+				if( grp.State == ItemState.Focus || grp.State == ItemState.SelectedFocus)
+				{
+					if(focused)
+					{
+						if(grp.SpecialGroup)
+						{
+							grpFstyle = grpFstyle.Extend(ii);
+						}
+						else
+						{
+							grpFstyle = grpFstyle.Extend(ih);
+						}
+					}
+				}
+				return grpFstyle;
+			}
+			else
+			{
+                ExplorerBarGroup parentGroup = null;
+				ExplorerBarItem item = null;
+                
+				if(ss == ExplorerArea.Items)
+				{
+					item = (ExplorerBarItem)o;
+					parentGroup = item.Group;
+					
+				}
+				else
+				{
+					parentGroup = (ExplorerBarGroup)o;
+				}
+
+				ExplorerBarFormatStyle itemStyle = fsLocal.Extend(hy);
+				itemStyle = itemStyle.Extend(parentGroup.ItemsFormatStyle);
+                if (ss == ExplorerArea.Items)
+				{
+					ExplorerBarFormatStyle itemStyle2 = itemStyle.Extend(item.FormatStyle);
+					bool focused = base.Enabled && parentGroup.Enabled && item.Enabled;
+			
+					if(item.State == ItemState.Focus || item.State == ItemState.SelectedFocus)
+					{
+						if(focused)
+						{
+							itemStyle2 = itemStyle2.Extend(ig);							
+						}
+					}
+					return itemStyle2;
+				}
+				else
+					return itemStyle;
+			}
+		}
+		/// <summary>
+		/// The brush covers the header rectangle for headers, the item bounds for items and the
+		/// whole client rectangle for group bodies. Null comes back only for a header whose style
+		/// is null.
+		/// </summary>
+		internal Brush GetBackgroundBrush(ExplorerArea ss, object o)
+		{
+			// A new brush is created on every call.
+			if (ss == ExplorerArea.Background)
+				return new SolidBrush(BackColor);
+			if(ss == ExplorerArea.GroupHeader)
+			{
+                ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+				ExplorerBarGroup grp = (ExplorerBarGroup)o;
+				if(fs != null)
+					return fs.GetBrush(grp.SelectClientRectangle());
+			}
+			else
+			{
+                ExplorerBarFormatStyle fs;
+                ExplorerBarGroup parentGroup = null;
+                ExplorerBarItem item = null;
+                if (ss == ExplorerArea.Items)
+                {
+                    item = (ExplorerBarItem)o;
+                    fs = this.GetRenderStyle(ss, o);
+                    return fs.GetBrush(item.Bounds);
+                }
+                else
+                {
+                    parentGroup = (ExplorerBarGroup)o;
+                    ExplorerBarFormatStyle style = this.GetRenderStyle(ss, o);
+                    return style.GetBrush(parentGroup.CalcClientRectangle());
+                }
+			}
+			return null;
+		}
+
+        internal Color GetBackgroundColor(ExplorerArea ss, object o)
+        {
+            if (ss == ExplorerArea.Background)
+                return this.BackColor;
+            if(ss == ExplorerArea.GroupHeader)
+			{
+			
+				ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+				ExplorerBarGroup grp = (ExplorerBarGroup)o;
+				if(fs != null)
+					return fs.BackColor;
+			}
+			else
+			{
+                ExplorerBarFormatStyle fs;
+                ExplorerBarGroup parentGroup = null;
+                ExplorerBarItem item = null;
+                if (ss == ExplorerArea.Items)
+                {
+                    item = (ExplorerBarItem)o;
+                    fs = this.GetRenderStyle(ss, o);
+                    return fs.BackColor;
+                }
+                else
+                {
+                    parentGroup = (ExplorerBarGroup)o;
+                    ExplorerBarFormatStyle style = this.GetRenderStyle(ss, o);
+                    return style.BackColor;
+                }
+
+
+			}
+			return Color.Empty;
+        }
+		/// <summary>
+		/// o must be an item for every area except GroupHeader. Separators have no text colour and
+		/// yield null.
+		/// </summary>
+		internal Brush GetForeColorBrush(ExplorerArea ss, object o)
+		{
+			ExplorerBarFormatStyle styleSheet = StyleSheet;
+			
+			if(ss == ExplorerArea.GroupHeader)
+			{
+				ExplorerBarGroup grp = (ExplorerBarGroup)o;
+				
+				ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+				return fs.GetForeColorBrush();
+			}
+			else
+			{
+				ExplorerBarItem item = (ExplorerBarItem)o;
+				if(item.ItemType == ItemType.Separator)
+					return null;
+				ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+				
+				return fs.GetForeColorBrush();
+			}
+		}
+        internal Color GetForeColor(ExplorerArea ss, object o)
+        {
+            ExplorerBarFormatStyle styleSheet = StyleSheet;
+
+            if (ss == ExplorerArea.GroupHeader)
+            {
+                ExplorerBarGroup grp = (ExplorerBarGroup)o;
+
+                ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+                return fs.ForeColor;
+            }
+            else
+            {
+                ExplorerBarItem item = (ExplorerBarItem)o;
+                // Separators yield Color.Empty.
+                if (item.ItemType == ItemType.Separator)
+                    return Color.Empty;
+                ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
+
+                return fs.ForeColor;
+            }
+        }
+        /// <summary>
+        /// Paints one area on request. For Items the param is an item, yet the whole body of its
+        /// group is painted, with the watermark drawn over it.
+        /// </summary>
+        internal void DrawSurfaceArea(Graphics dc, ExplorerArea area, object param)
+		{
+			if(area == ExplorerArea.Background)
+			{
+				this.DrawClientBackground(dc, ClientRectangle, ClientRectangle, true);
+			}
+			else
+			{
+                var render = StyleSheet;
+				ExplorerBarGroup group = null;
+				ExplorerBarItem item = null;
+				if(area == ExplorerArea.Items)
+				{
+					item = (ExplorerBarItem)param;
+					group = item.Group;
+					
+				}
+				else
+				{
+					group = (ExplorerBarGroup)param;
+				}
+
+				if(area == ExplorerArea.GroupHeader)
+				{
+					ExplorerBarFormatStyle _specialFstyle2 = null;
+					if(group.SpecialGroup)
+					{
+						_specialFstyle2 = render.Extend(hx);
+					}
+					else
+					{
+						_specialFstyle2 = render.Extend(hw);
+					}
+					ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(group.FormatStyle);
+					// This header style leaves out the focus layer that GetRenderStyle adds.
+					this.DrawGroupHeader( dc, group, group.SelectClientRectangle(), grpFstyle, false);
+					grpFstyle.DisposeTempStyle();
+					_specialFstyle2.DisposeTempStyle();
+				}
+				else
+				{			
+					ExplorerBarFormatStyle itemStyle = render.Extend(hy);
+					itemStyle = itemStyle.Extend(group.ItemsFormatStyle);
+                    if (area == ExplorerArea.Items)
+                    {
+                        if (!this.IsThemedArea(ThemedArea.Items))
+                        {
+                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), itemStyle.GetBrush(group.CalcClientRectangle()), group.CalcClientRectangle());
+                        }
+                        else
+                        {
+                            // iy is created on first use here as well, since the themed brush
+                            // below needs it.
+                            if (this.iy == null)
+                            {
+                                this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                            }
+                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), this.iy.GetControlBackgroundBrush(), group.CalcClientRectangle());
+                        }
+                        group.WatermarkImage.RenderWatermarkImage(dc, group.CalcClientRectangle());
+                    }
+                    else
+                    {
+                        ExplorerBarFormatStyle et2 = itemStyle.Extend(item.FormatStyle);
+                        this.DrawItem(dc, item, item.Bounds, et2, false);
+                        et2.DisposeTempStyle();
+                    }
+					itemStyle.DisposeTempStyle();
+				}
+				render.DisposeTempStyle();
+			}
+			
+		}
+
+
+	}
+}

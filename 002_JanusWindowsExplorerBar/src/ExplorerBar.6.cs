@@ -1,0 +1,1075 @@
+using System;
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Drawing.Drawing2D;
+using System.Windows.Forms;
+using System.Windows.Forms.Design;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+using Janus.Windows.ExplorerBar.Design;
+#if !SL
+#endif
+
+#pragma warning disable 1591
+namespace Janus.Windows.ExplorerBar
+{
+    /// <summary>
+    /// Represents a container and layout manager of <see cref="ExplorerBarGroup"/> objects.
+    /// </summary>
+    public partial class ExplorerBar
+    {
+        private static readonly object reservedEventKey = new object();
+        private static readonly object groupClickEvent = new object();
+        private static readonly object groupClosedEvent = new object();
+        private static readonly object groupClosingEvent = new object();
+        private static readonly object groupCollapsedEvent = new object();
+        private static readonly object groupCollapsingEvent = new object();
+        private static readonly object groupExpandedEvent = new object();
+        private static readonly object groupExpandingEvent = new object();
+        private static readonly object itemClickEvent = new object();
+        private static readonly object drawExplorerBarAreaEvent = new object();
+        private static readonly object LayoutLoadEvent = new object();
+        private static readonly object CurrentLayoutChangedEvent = new object();
+        private static readonly object CurrentLayoutChangingEvent = new object();
+
+        #region Drawing Methods
+
+        #region DrawGroups
+        /// <summary>
+        /// Draws the collection of groups.
+        /// </summary>
+        /// <param name="Graph">Graph on which to draw the groups</param>
+        /// <param name="gb">Group collection belonging to the ExplorerBar</param>
+        /// <param name="rc">Rectangle that will be the area used to draw the groups and their items</param>
+        private void DrawGroups(Graphics Graph, ExplorerBarGroup gb, Rectangle rc, ExplorerBarFormatStyle style, Color fontColor)
+        {
+            if (Groups.Count == 0)
+                return;
+            bool ownerDrawn = false;
+
+            //find intersected rectangle between the update rectangle and client rectangle
+            Rectangle rcItems = Rectangle.Intersect(rc, gb.DrawRectangle);
+
+            ExplorerBarFormatStyle itemStyle;
+
+            bool itemsAreOwnerDrawn = IsOwnerDrawnArea(OwnerDrawnArea.Item);
+
+            Region RegionPrev = Graph.Clip;
+
+            Region itemClip = new Region(gb.DrawRectangle);
+            Graph.Clip = itemClip;
+
+            UpdateArea(ExplorerArea.Items);
+
+            DrawExplorerBarAreaEventArgs de;
+            foreach (ExplorerBarItem item in gb.Items)
+            {
+                if (item.Visible && !item.Container)
+                {
+                    Rectangle drawRect = Rectangle.Intersect(rcItems, item.Bounds);
+
+                    //Only draw the item if we have something to draw
+                    if (!(drawRect.IsEmpty))
+                    {
+                        itemStyle = new ExplorerBarFormatStyle(style);
+                        itemStyle = itemStyle.Combine(item.FormatStyle);
+
+                        if (itemsAreOwnerDrawn)
+                        {
+                            de = new DrawExplorerBarAreaEventArgs(Graph, this, ExplorerBarArea.Items, item.Bounds, item);
+                            OnDrawExplorerBarArea(de);
+                            ownerDrawn = de.Handled;
+                        }
+
+                        //Draw the item image and text
+                        if (!ownerDrawn)
+                            DrawItem(Graph, item, item.Bounds, itemStyle, true);
+
+                        itemStyle.ReleaseBrushes();
+                    }
+                }
+            }
+
+            //Call helper function to release the brush we set up to draw the text and image
+            style.ReleaseBrushes();
+            itemClip.Dispose();
+            itemClip = null;
+            Graph.Clip = RegionPrev;
+        }
+        #endregion
+        internal void DrawText(Graphics graphics, AlphaMode alphaMode, string text, Font font, StringFormat format,
+            Rectangle bounds, bool isGroup)
+        {
+            if (jk == null)
+                jk = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, jw, alphaMode);
+            if (jk != null)
+                graphics.DrawString(text, font, jk, bounds, format);
+        }
+
+        #endregion
+
+        [TypeConverter(typeof(FlagsEnumConverter))]
+        [DefaultValue(OwnerDrawnArea.None)]
+        [EditorAttribute(typeof(FlagsEnumEditor), typeof(UITypeEditor))]
+        [Description("Gets or sets a value specifying which area of a ExplorerBar control needs to be drawn manually.")]
+        public OwnerDrawnArea OwnerDrawnArea
+        {
+            get { return ji; }
+            set { ji = value; }
+        }
+
+        [DefaultValue(ThemedArea.All)]
+        [TypeConverter(typeof(FlagsEnumConverter))]
+        [EditorAttribute(typeof(FlagsEnumEditor), typeof(UITypeEditor))]
+        [Description("Specifies which parts of the ExplorerBar will be drawn using Windows XP Visual Styles.")]
+        public ThemedArea ThemedAreas
+        {
+            get { return jj; }
+            set
+            {
+                if (jj != value)
+                {
+                    jj = value;
+                    if ((jj & ThemedArea.ScrollBar) != 0)
+                        ScrollBarStyle.Enabled = true;
+                    else
+                        ScrollBarStyle.Enabled = false;
+                    Invalidate(true);
+                }
+            }
+        }
+        private bool UsingXPTheme
+        {
+            get { return jl; }
+            set
+            {
+                if (jl != value)
+                {
+                    jl = value;
+                    UpdateLayout();
+                }
+            }
+        }
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            ExplorerBarFormatStyle StylePrev = GetControlStyle();
+
+            UpdateTheme();
+            if (iy == null && jl)
+            {
+                iy = new ExplorerBarThemedObjectsCollection(hk.Images[0],
+                  hk.Images[1],
+                  hk.Images[2]);
+            }
+
+            Region OriginalClip = e.Graphics.Clip;
+
+            hh = ClientRectangle;
+
+            bool ownerDrawn = false;
+
+            if (IsOwnerDrawnArea(OwnerDrawnArea.Background))
+            {
+                DrawExplorerBarAreaEventArgs de = new DrawExplorerBarAreaEventArgs(e.Graphics, this, ExplorerBarArea.Background, hh, null);
+                OnDrawExplorerBarArea(de);
+                ownerDrawn = de.Handled;
+            }
+
+            if (!ownerDrawn)
+                DrawBackground(e.Graphics, hh, e.ClipRectangle, true);
+
+            Region clientAreaRegion = new Region(hh);
+            //Update the graphics surface to reflect any changes
+            e.Graphics.Clip = clientAreaRegion;
+
+            DrawGroups(e.Graphics, e.ClipRectangle);
+            clientAreaRegion.Dispose();
+            clientAreaRegion = null;
+
+            e.Graphics.Clip = OriginalClip;
+
+            DrawBorder(e.Graphics);
+
+            StylePrev.ReleaseBrushes();
+
+            if (iy != null)
+            {
+                iy.ReleaseStyleObjects();
+                iy = null;
+            }
+
+            base.OnPaint(e);
+        }
+
+        internal void DrawBorder(Graphics graphics)
+        {
+            if (GetEffectiveBorderStyle() == BorderStyle.None)
+                return;
+            ExplorerBarFormatStyle style = GetControlStyle();
+            //Check if we need to draw border
+            if (!IsThemedArea(ThemedArea.Border))
+            {
+                //Draw border
+                Color color = BackColor;
+                hh = GraphicsHelper.GetOffice2007Border(graphics, color, hm, ClientRectangle, GetEffectiveBorderStyle());
+                return;
+            }
+            if (iy == null)
+                iy = new ExplorerBarThemedObjectsCollection(hk.Images[0],
+                  hk.Images[1],
+                  hk.Images[2]);
+
+            if (VisualStyleAreas.BorderStyle == VisualStyle.Office2003
+                || (VisualStyleAreas.BorderStyle == VisualStyle.Default
+                && this.VisualStyle == VisualStyle.Office2003))
+            {
+                Pen penBorder = new Pen(iy.InnerBorder);
+                hh =
+                            GraphicsHelper.DrawRectangle(graphics, penBorder, ClientRectangle);
+                penBorder.Dispose();
+                penBorder = null;
+                return;
+            }
+            //draw border
+            hh =
+                GraphicsHelper.DrawRectangle(graphics, iy.DropDownPen, ClientRectangle);
+
+            //Draw the control's ClientRectangle highlight
+            hh =
+                GraphicsHelper.DrawRectangle(graphics, SystemPens.ControlLightLight, hh);
+        }
+
+        private void UpdateTheme()
+        {
+            if (jj != ThemedArea.None && ExplorerBarThemedObjectsCollection.IsVisualStylesSupported(this.VisualStyle == VisualStyle.Office2003))
+            {
+                UsingXPTheme = true;
+                return;
+            }
+            UsingXPTheme = false;
+        }
+
+        internal void ToggleGroupExpanded(ExplorerBarGroup group)
+        {
+            GroupCancelEventArgs ce = new GroupCancelEventArgs(group);
+            bool expand = !group.expanded;
+            if (group.Expanded)
+                OnGroupCollapsing(ce);
+            else
+                OnGroupExpanding(ce);
+            if (!ce.Cancel)
+            {
+                GroupEventArgs ge = new GroupEventArgs(group);
+                group.SetExpanded(expand);
+                if (jd != Effect.None && !DesignMode && !ip && !iz)
+                {
+                    if (group.Items.Count > 0)
+                        AnimateGroup(group);
+                }
+                else
+                    UpdateLayout();
+                if (group.Expanded)
+                    OnGroupExpanded(ge);
+                else
+                    OnGroupCollapsed(ge);
+            }
+        }
+
+        private ExplorerBarItem GetItem(int x, int y)
+        {
+            if (hj.Count > 0)
+            {
+                foreach (ExplorerBarGroup group in hj)
+                {
+                    if (group.Visible)
+                    {
+                        foreach (ExplorerBarItem item in group.Items)
+                        {
+                            if (item.Visible && item.Bounds.Contains(x, y))
+                                return item;
+                        }
+                    }
+                }
+            }
+            return null;
+        }
+
+        #region OnMouseLeave
+        /// <summary>
+        /// If the mouse leaves the control, reset the Hot item and Hot group
+        /// </summary>
+        /// <param name="e">EventArgs</param>
+        protected override void OnMouseLeave(EventArgs e)
+        {
+            base.OnMouseLeave(e);
+
+            //Reset the hot item and the hot group
+            SetHotItem(null);
+            SetHotGroup(null);
+        }
+        #endregion
+
+        #region OnMouseUp
+
+        /// <summary>
+        /// Occurs when the mouse pointer is over the control and a mouse button is released.
+        /// </summary>
+        /// <param name="e">A <see cref="MouseEventArgs"/> that contains the event data.</param>
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            ExplorerBarGroup eGroup;
+            GroupCancelEventArgs ge;
+            GroupEventArgs grpe;
+
+            if (HotGroup != null
+                && (HotGroup.ItemState == ItemState.Selected || HotGroup.ItemState == ItemState.SelectedFocus)
+                && HotGroup.Enabled)
+            {
+                HotGroup.SelectItem(false);
+
+                if (jm)
+                {
+                    if (jn.InnerAreaBounds.Contains(e.X, e.Y))
+                    {
+                        //If the inner area of the group is clicked, raise the group close
+                        //cancelable events, and if Cancel = false then close the group as well
+                        eGroup = jn;
+                        ge = new GroupCancelEventArgs(eGroup);
+                        OnGroupClosing(ge);
+                        if (!ge.Cancel)
+                        {
+                            eGroup.Visible = false;
+                            grpe = new GroupEventArgs(eGroup);
+                            OnGroupClosed(grpe);
+                        }
+                    }
+                }
+                else if (PressedGroup == HotGroup)
+                {
+                    eGroup = HotGroup;
+
+                    //If we clicked, but not on the expand button, fire the GroupClick event
+                    if (!eGroup.ExpandButtonRect.Contains(e.X, e.Y))
+                    {
+                        grpe = new GroupEventArgs(HotGroup);
+                        OnGroupClick(grpe);
+                    }
+
+                    SetActiveGroup(eGroup);
+                    if (eGroup.Expandable)
+                    {
+                        eGroup.Expanded = !(eGroup.Expanded);
+                        Invalidate(eGroup.FullRectangle);
+                    }
+                    if (jn != null)
+                        HotGroup.SetItemState(ItemState.Focus);
+                }
+            }
+            else if (PressedItem != null)
+            {
+                if (PressedItem == GetItemAt(e.X, e.Y))
+                {
+                    //Fire the ItemClick event
+                    ItemEventArgs ie = new ItemEventArgs(PressedItem);
+                    SelectedItem = PressedItem;
+                    SetActiveItem(PressedItem);
+                    OnItemClick(ie);
+                }
+            }
+            jm = false;
+            PressedGroup = null;
+            PressedItem = null;
+        }
+        #endregion
+
+        #region OnMouseDown
+
+        /// <summary>
+        /// Occurs when the mouse pointer is over the control and a mouse button is pressed.
+        /// </summary>
+        /// <param name="e">A <see cref="MouseEventArgs"/> that contains the event data.</param>
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            base.OnMouseDown(e);
+
+            if (e.Button == MouseButtons.Left)
+            {
+                //Workaround to get Mouse down on Inactive Window.
+                if (hf)
+                    GraphicsHelper.EnableHiddenform(this);
+                ExplorerBarGroup group = GetGroup(e.X, e.Y);
+                if (group != null && group.Enabled && Enabled)
+                {
+                    jm = group.InnerAreaBounds.Contains(e.X, e.Y);
+
+                    group.SetItemState(ItemState.SelectedFocus);
+
+                    if (jm)
+                        group.SelectItem(true);
+                    else
+                        SetHotGroup(group);
+
+                    PressedGroup = group;
+
+                    return;
+                }
+
+                ExplorerBarItem HotItem = GetItem(e.X, e.Y);
+
+                if (HotItem != null &&
+                    HotItem.Visible &&
+                    HotItem.ItemType == ExplorerBarItemType.Button &&
+                    HotItem.Enabled &&
+                    Enabled && HotItem.Group.Enabled && !HotItem.Container)
+                {
+                    PressedItem = HotItem;
+                }
+            }
+        }
+        #endregion
+
+        #region ChangeFormatStyle
+        private ExplorerBarFormatStyle GetGroupStyle(ExplorerBarGroup group)
+        {
+            ExplorerBarFormatStyle style = GetControlStyle();
+            ExplorerBarFormatStyle mergedStyle = style.Combine(hw);
+            ExplorerBarFormatStyle newStyle = mergedStyle.Combine(group.FormatStyle);
+            if (mergedStyle != newStyle)
+                mergedStyle.ReleaseBrushes();
+            if (style != newStyle)
+                style.ReleaseBrushes();
+            return newStyle;
+        }
+        #endregion
+
+        private ExplorerBarGroup HotGroup
+        {
+            get { return jn; }
+        }
+        private void SetHotGroup(ExplorerBarGroup nHotGroup)
+        {
+            if (jn != nHotGroup)
+            {
+                Rectangle rcBounds = Rectangle.Empty;
+                if (jn != null)
+                {
+                    HotGroup.SelectItem(false);
+                    jn.IsItemActive = false;
+                    jn.SetItemState(ItemState.Normal);
+                    rcBounds = jn.FullRectangle;
+                    rcBounds.Inflate(1, 1);
+                    Invalidate(rcBounds);
+                }
+
+                jn = nHotGroup;
+
+                if (jn != null)
+                {
+                    if (jn.ItemState != ItemState.Selected
+                        && jn.ItemState != ItemState.SelectedFocus
+                        && !jn.IsItemActive)
+                        jn.SetItemState(ItemState.Focus);
+                    rcBounds = jn.FullRectangle;
+                    rcBounds.Inflate(1, 1);
+                    Invalidate(rcBounds);
+                }
+            }
+            else
+                if (jn != null && jn.ItemState != ItemState.SelectedFocus)
+                {
+                    if (nHotGroup.IsItemActive || jm)
+                        jn.SetItemState(ItemState.Normal);
+                    else
+                    {
+                        jn.SetItemState(ItemState.Focus);
+                        Rectangle rcBounds = jn.FullRectangle;
+                        rcBounds.Inflate(1, 1);
+                        Invalidate(rcBounds);
+                    }
+                }
+        }
+
+        private ExplorerBarItem ActiveItem
+        {
+            get { return jo; }
+        }
+        private void SetActiveItem(ExplorerBarItem nSelItem)
+        {
+            if (jo != nSelItem)
+            {
+                if (!hf && nSelItem != null)
+                    return;
+                jo = nSelItem;
+                if (jo != null)
+                {
+                    if (!ActiveItem.Container && !Focused)
+                        GraphicsHelper.EnableHiddenform(this);
+                    jp = null;
+                }
+                SelectedItem = nSelItem;
+                Invalidate();
+            }
+        }
+
+        private ExplorerBarGroup ActiveGroup
+        {
+            get
+            {
+                if (jp != null)
+                    return jp;
+                return (jo != null ? jo.Group : null);
+            }
+        }
+
+        private void SetActiveGroup(ExplorerBarGroup _selGroup)
+        {
+            if (jp != _selGroup)
+            {
+                if (!hf && _selGroup != null)
+                    return;
+                jp = _selGroup;
+                if (jp != null)
+                    jo = null;
+
+                Invalidate();
+            }
+        }
+
+        private ExplorerBarItem HotItem
+        {
+            get { return jq; }
+        }
+        private void SetHotItem(ExplorerBarItem nHotItem)
+        {
+            if (nHotItem != jq)
+            {
+                if (jq != null)
+                {
+                    jq.itemState = ItemState.Normal;
+                    Invalidate(jq.Bounds);
+                }
+
+                jq = nHotItem;
+                if (jq != null)
+                {
+                    if (jq.itemState != ItemState.SelectedFocus)
+                        jq.itemState = ItemState.Focus;
+
+                    Invalidate(jq.Bounds);
+                }
+
+            }
+        }
+
+        private void SetCursor(Cursor csr)
+        {
+            if (csr == null)
+            {
+                if (jr != null)
+                {
+                    Cursor = jr;
+                    jr = null;
+                }
+            }
+            else if (csr != Cursor)
+            {
+                if (jr == null)
+                    jr = Cursor;
+                Cursor = csr;
+            }
+        }
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            base.OnMouseMove(e);
+
+            ExplorerBarGroup gb = GetGroup(e.X, e.Y);
+
+            if (gb != null)
+            {
+                SetCursor(gb.Cursor);
+
+                if (gb.ToolTipText != string.Empty)
+                {
+                    if (jv != gb.InstanceID)
+                    {
+                        jv = gb.InstanceID;
+                        ju = -1;
+                        CreateTip(gb.ToolTipText);
+                    }
+                }
+                else if (jt != null)
+                {
+                    jt.Dispose();
+                    jt = null;
+                    ju = -1;
+                    jv = -1;
+                }
+
+                if (e.Button == MouseButtons.Left)
+                {
+                    if (jm)
+                        gb.SelectItem(gb.InnerAreaBounds.Contains(e.X, e.Y));
+                    else
+                        gb.SetItemState(ItemState.SelectedFocus);
+                }
+
+                SetHotItem(null);
+
+                //Mark the group we are hovering over
+                gb.IsItemActive = (gb.InnerAreaBounds.Contains(e.X, e.Y));
+
+                SetHotGroup(gb);
+            }
+            else
+            {
+                SetHotGroup(null);
+
+                ExplorerBarItem it = GetItem(e.X, e.Y);
+
+                if (it != null)
+                {
+                    SetCursor(it.Cursor);
+
+                    if (it.ToolTipText != string.Empty
+                        && ju != it.InstanceID)
+                    {
+                        ju = it.InstanceID;
+                        jv = -1;
+                        CreateTip(it.ToolTipText);
+                    }
+                    SetHotItem(it);
+                }
+                else
+                {
+                    SetCursor(null);
+
+                    if (jt != null)
+                    {
+                        jt.Dispose();
+                        jt = null;
+                        ju = -1;
+                        jv = -1;
+                    }
+                    SetHotItem(null);
+                }
+            }
+
+        }
+        [DefaultValue(true)]
+        [Description("Indicates whether a ToolTip is shown when the mouse passes over a group or item.")]
+        public bool ShowToolTips
+        {
+            get { return js; }
+            set { js = value; }
+        }
+        private void CreateTip(string text)
+        {
+            if (InnerContainer == null || InnerContainer.ContainsFocus)
+            {
+                if (js)
+                {
+                    if (jt != null)
+                    {
+                        jt.Dispose();
+                        jt = null;
+                    }
+                    jt = new ToolTip();
+                    jt.SetToolTip(this, text);
+                }
+            }
+        }
+
+        #region HitTest
+        /// <summary>
+        /// Returns an object providing details about a <see cref="ExplorerBar"/> area under the mouse pointer.
+        /// </summary>
+        /// <returns>An object providing details about a <see cref="ExplorerBar"/> area under the mouse pointer.</returns>
+        public HitTest HitTest()
+        {
+            Point pt = Cursor.Position;
+            pt = PointToClient(pt);
+
+            return HitTest(pt);
+        }
+        /// <summary>
+        /// Returns an object providing details about a <see cref="ExplorerBar"/> area under the specified X,Y coordinates.
+        /// </summary>
+        /// <returns>An object providing details about a <see cref="ExplorerBar"/> area under the specified X,Y coordinates.</returns>
+        /// <param name="x">The x coordinate</param>
+        /// <param name="y">The y coordinate</param>
+
+        #endregion
+        public HitTest HitTest(int x, int y)
+        {
+            Point pt = new Point(x, y);
+            return HitTest(pt);
+        }
+        public HitTest HitTest(Point pt)
+        {
+            if (gs.Bounds.Contains(pt) && gs.Visible)
+                return Janus.Windows.ExplorerBar.HitTest.ScrollBar;
+
+            HitTest hitTest;
+            foreach (ExplorerBarGroup group in hj)
+            {
+                if (group.FullRectangle.Contains(pt))
+                    hitTest = Janus.Windows.ExplorerBar.HitTest.ExplorerBarGroup;
+                else if (group.DrawRectangle.Contains(pt))
+                    hitTest = Janus.Windows.ExplorerBar.HitTest.ExplorerBarItem;
+                else
+                    continue;
+                return hitTest;
+            }
+            return Janus.Windows.ExplorerBar.HitTest.None;
+        }
+
+        #region OnItemClick
+        /// <summary>
+        /// Call this method to have the ItemClick event fired when you wish
+        /// </summary>
+        /// <param name="item">The item that is being hit</param>
+        internal void FireItemClick(ExplorerBarItem item)
+        {
+            ItemEventArgs ie = new ItemEventArgs(item);
+            OnItemClick(ie);
+        }
+
+        #endregion
+        /// <summary>
+        /// Gets the item under the cursor
+        /// </summary>
+        /// <returns>The item under the cursor</returns>
+        public ExplorerBarItem GetItemAt()
+        {
+            Point pt = Cursor.Position;
+            pt = PointToClient(pt);
+            return GetItem(pt.X, pt.Y);
+        }
+
+        /// <summary>
+        /// Gets the item based upon X,Y coordinates
+        /// </summary>
+        /// <param name="x">The x coord</param>
+        /// <param name="y">The y coord</param>
+        /// <returns>An item if we are over an item and null otherwise</returns>
+        public ExplorerBarItem GetItemAt(int x, int y)
+        {
+            return GetItem(x, y);
+        }
+
+        /// <summary>
+        /// Gets the item based upon a point
+        /// </summary>
+        /// <param name="point">The point to query</param>
+        /// <returns>Returns an item if the point supplied intersects an item, otherwise returns null</returns>
+        public ExplorerBarItem GetItemAt(Point point)
+        {
+            return GetItem(point.X, point.Y);
+        }
+
+        /// <summary>
+        /// Gets the group under the cursor
+        /// </summary>
+        /// <returns>The group under cursor</returns>
+        public ExplorerBarGroup GetGroupAt()
+        {
+            Point pt = Cursor.Position;
+            pt = PointToClient(pt);
+            return GetGroup(pt.X, pt.Y);
+        }
+
+        /// <summary>
+        /// Gets the group based upon its coords
+        /// </summary>
+        /// <param name="x">The x coordinate of the group to get</param>
+        /// <param name="y">The y coordinate of the group to get</param>
+        /// <returns>Returns a group if one is present at the X,Y coordinates, otherwise returns null</returns>
+        public ExplorerBarGroup GetGroupAt(int x, int y)
+        {
+            return GetGroup(x, y);
+        }
+
+        /// <summary>
+        /// Gets the group based upon a point
+        /// </summary>
+        /// <param name="point">The point to query</param>
+        /// <returns>Returns a group if one was derived at the point, otherwise returns null</returns>
+        public ExplorerBarGroup GetGroupAt(Point point)
+        {
+            return GetGroup(point.X, point.Y);
+        }
+
+        private ExplorerBarGroup GetGroup(int x, int y)
+        {
+            foreach (ExplorerBarGroup group in hj)
+            {
+                if (group.Visible &&
+                    group.FullRectangle.Contains(x, y))
+                {
+                    return group;
+                }
+            }
+            return null;
+        }
+
+        [DefaultValue(-1)]
+        [Description("Gets or sets a value specifying the level of alpha (transparency) used to draw the objects in the " + nameof(ExplorerBar) + " control.")]
+        public int Alpha
+        {
+            get { return jw; }
+            set
+            {
+                if (value < -1 || value > 255)
+                    throw new ArgumentOutOfRangeException();
+                if (value != jw)
+                {
+                    jw = value;
+                    Invalidate(true);
+                }
+            }
+        }
+
+        [DefaultValue(AlphaMode.Opaque)]
+        [Description("Specifies the level of alpha to use in the " + nameof(ExplorerBar) + " control.")]
+        public AlphaMode AlphaMode
+        {
+            get { return jx; }
+            set
+            {
+                if (!Enum.IsDefined(typeof(AlphaMode), value))
+                    throw new InvalidEnumArgumentException();
+
+                if (value == AlphaMode.Empty)
+                    throw new ArgumentException();
+
+                if (jx != value)
+                {
+                    jx = value;
+                    Invalidate(true);
+                }
+            }
+        }
+
+        [DefaultValue(AlphaMode.Empty)]
+        [Description("Specifies the level of alpha (transparency) to use in the background.")]
+        public AlphaMode BackColorAlphaMode
+        {
+            get { return jy; }
+            set
+            {
+                if (!Enum.IsDefined(typeof(AlphaMode), value))
+                    throw new InvalidEnumArgumentException();
+
+                if (value != BackColorAlphaMode)
+                {
+                    jy = value;
+                    Invalidate(true);
+                }
+            }
+        }
+
+        [DefaultValue(AlphaMode.Empty)]
+        [Description("Specifyies the level of alpha (transparency) to use in the foreground.")]
+        public AlphaMode ForeColorAlphaMode
+        {
+            get { return jz; }
+            set
+            {
+                if (!Enum.IsDefined(typeof(AlphaMode), value))
+                    throw new InvalidEnumArgumentException();
+
+                if (jz != value)
+                {
+                    jz = value;
+                    Invalidate(true);
+                }
+
+            }
+        }
+
+        private AlphaMode GetBackColorAlphaMode()
+        {
+            if (BackColorAlphaMode != AlphaMode.Empty)
+                return BackColorAlphaMode;
+            return jx;
+        }
+        private AlphaMode GetForeColorAlphaMode()
+        {
+            if (jz != AlphaMode.Empty)
+                return jz;
+            return jx;
+        }
+        #region Event Defintions
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> is about to be expanded by either a programmatic modification or user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup is about to be expanded by either a programmatic modification or user interaction.")]
+        public event GroupCancelEventHandler GroupExpanding
+        {
+            add { Events.AddHandler(groupExpandingEvent, value); }
+            remove { Events.RemoveHandler(groupExpandingEvent, value); }
+        }
+        protected virtual void OnGroupExpanding(GroupCancelEventArgs e)
+        {
+            if (Events[groupExpandingEvent] is GroupCancelEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> is about to be closed by user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup is about to be closed by user interaction.")]
+        public event GroupCancelEventHandler GroupClosing
+        {
+            add { Events.AddHandler(groupClosingEvent, value); }
+            remove { Events.RemoveHandler(groupClosingEvent, value); }
+        }
+        protected virtual void OnGroupClosing(GroupCancelEventArgs e)
+        {
+            if (Events[groupClosingEvent] is GroupCancelEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> is closed by user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup is closed by user interaction.")]
+        public event GroupEventHandler GroupClosed
+        {
+            add { Events.AddHandler(groupClosedEvent, value); }
+            remove { Events.RemoveHandler(groupClosedEvent, value); }
+        }
+        protected virtual void OnGroupClosed(GroupEventArgs e)
+        {
+            if (Events[groupClosedEvent] is GroupEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> is about to be collapsed by either a programmatic modification or user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup is about to be collapsed by either a programmatic modification or user interaction.")]
+        public event GroupCancelEventHandler GroupCollapsing
+        {
+            add { Events.AddHandler(groupCollapsingEvent, value); }
+            remove { Events.RemoveHandler(groupCollapsingEvent, value); }
+        }
+        protected virtual void OnGroupCollapsing(GroupCancelEventArgs e)
+        {
+            if (Events[groupCollapsingEvent] is GroupCancelEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> was expanded by either a programmatic modification or user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup was expanded by either a programmatic modification or user interaction.")]
+        public event GroupEventHandler GroupExpanded
+        {
+            add { Events.AddHandler(groupExpandedEvent, value); }
+            remove { Events.RemoveHandler(groupExpandedEvent, value); }
+        }
+        protected virtual void OnGroupExpanded(GroupEventArgs e)
+        {
+            if (Events[groupExpandedEvent] is GroupEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when an <see cref="ExplorerBarGroup"/> was collapsed by either a programmatic modification or user interaction.
+        /// </summary>
+        [Description("Event fired when an ExplorerBarGroup was collapsed by either a programmatic modification or user interaction.")]
+        public event GroupEventHandler GroupCollapsed
+        {
+            add { Events.AddHandler(groupCollapsedEvent, value); }
+            remove { Events.RemoveHandler(groupCollapsedEvent, value); }
+        }
+        protected virtual void OnGroupCollapsed(GroupEventArgs e)
+        {
+            if (Events[groupCollapsedEvent] is GroupEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Raised after a layout is loaded.
+        /// </summary>
+        [Description("Occurs after a layout is loaded.")]
+        public event EventHandler LayoutLoad
+        {
+            add { Events.AddHandler(LayoutLoadEvent, value); }
+            remove { Events.RemoveHandler(LayoutLoadEvent, value); }
+        }
+        protected virtual void OnLayoutLoad(EventArgs e)
+        {
+            if (Events[LayoutLoadEvent] is EventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Raised after the <see cref="CurrentLayout"/> property has changed.
+        /// </summary>
+        [Description("Occurs after the CurrentLayout property has changed.")]
+        public event EventHandler CurrentLayoutChanged
+        {
+            add { Events.AddHandler(CurrentLayoutChangedEvent, value); }
+            remove { Events.RemoveHandler(CurrentLayoutChangedEvent, value); }
+        }
+        protected virtual void OnCurrentLayoutChanged(EventArgs e)
+        {
+            if (Events[CurrentLayoutChangedEvent] is EventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Raised before the <see cref="CurrentLayout"/> property changes
+        /// </summary>
+        [Description("Occurs before the CurrentLayout property changes")]
+        public event CancelEventHandler CurrentLayoutChanging
+        {
+            add { Events.AddHandler(CurrentLayoutChangingEvent, value); }
+            remove { Events.RemoveHandler(CurrentLayoutChangingEvent, value); }
+        }
+        protected virtual void OnCurrentLayoutChanging(CancelEventArgs e)
+        {
+            if (Events[CurrentLayoutChangingEvent] is CancelEventHandler handler) handler(this, e);
+        }
+
+        /// <summary>
+        /// Event fired when the user clicks on an <see cref="ExplorerBarItem"/>
+        /// </summary>
+        [Description("Event fired when the user clicks on an ExplorerBarItem.")]
+        public event ItemEventHandler ItemClick
+        {
+            add { Events.AddHandler(itemClickEvent, value); }
+            remove { Events.RemoveHandler(itemClickEvent, value); }
+        }
+        protected virtual void OnItemClick(ItemEventArgs e)
+        {
+            if (Events[itemClickEvent] is ItemEventHandler handler) handler(this, e);
+        }
+
+        #region ExplorerBarDNDEvents
+        public event DrawExplorerBarAreaEventHandler DrawExplorerBarArea
+        {
+            add { Events.AddHandler(drawExplorerBarAreaEvent, value); }
+            remove { Events.RemoveHandler(drawExplorerBarAreaEvent, value); }
+        }
+        protected virtual void OnDrawExplorerBarArea(DrawExplorerBarAreaEventArgs e)
+        {
+            if (Events[drawExplorerBarAreaEvent] is DrawExplorerBarAreaEventHandler handler) handler(this, e);
+        }
+        #endregion
+
+        /// <summary>
+        /// Event fired when the user clicks on a <see cref="ExplorerBarGroup"/>.
+        /// </summary>
+        [Description("Event fired when the user clicks on a ExplorerBarGroup.")]
+        public event GroupEventHandler GroupClick
+        {
+            add { Events.AddHandler(groupClickEvent, value); }
+            remove { Events.RemoveHandler(groupClickEvent, value); }
+        }
+        protected virtual void OnGroupClick(GroupEventArgs e)
+        {
+            if (Events[groupClickEvent] is GroupEventHandler handler) handler(this, e);
+        }
+        #endregion
+    }
+}
+#pragma warning restore 1591

@@ -1,0 +1,1092 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+
+namespace Janus.Windows.ButtonBar
+{
+	/// <summary>
+	/// Represents a button bar with various controls.
+	/// </summary>
+	public partial class ButtonBar : Control, IJanusControl
+	{
+		/// <summary>
+		/// Shifts every item of ig back by one step of hx's size, then moves hx forward and updates
+		/// fo and fr. Any exception is caught and dropped, so callers never see a failure here.
+		/// </summary>
+		internal void Updationgroups()
+		{
+			try
+			{
+				bool hori;
+				ButtonBarItem iterItem, pimItem;
+				int groupsHeight, itemHeight;
+				bool fullItem;
+
+				hori = false;
+				if (this.il == ButtonBarOrientation.Horizontal) hori = true;
+				iterItem = ByLastVisibleItem( this.ig );
+				// Returns before any item moves. iterItem has been looked up but not used.
+				if( this.hx == null )
+				{
+					return;
+				}
+				pimItem = WhereFirstVisibleItem( this.hx.Index );
+
+				if( this.ig.View == ButtonBarView.SmallIcons )
+				{
+					foreach( ButtonBarItem item in this.ig.Items )
+					{
+						if( !hori )
+							item.ClientArea_Y = item.ClientArea_Y - this.hx.ClientArea.Height;
+						else
+							item.ClientArea_X = item.ClientArea_X - this.hx.ClientArea.Width;
+					}
+
+					Invalidate( this.gn );
+					allGroups_CollectionChanged();
+					// pimItem was looked up before the shift. Horizontally the item is instead
+					// found one pixel inside the top-left corner of gn, after the shift.
+					if( this.hx.Index < iterItem.Index )
+					{
+						if( !hori )
+						{
+							this.hx = pimItem;
+						}
+						else
+						{
+							this.hx = ItemAtLocation( this.gn.Left + 1, this.gn.Top + 1 );
+						}
+					}
+
+					if( this.hx.Index > 0 )
+					{
+						if( !this.fo.Enabled )
+						{
+							this.fo.SetMode( true );
+						}
+					}
+
+					// fr is switched off once the last visible item's far edge lies inside gn. A
+					// null iterItem counts as inside.
+					if( !hori )
+					{
+						if( iterItem == null || iterItem.ClientArea.Bottom < this.gn.Bottom )
+							this.fr.SetMode( false );
+					}
+					else
+					{
+						if( iterItem == null || iterItem.ClientArea.Right < this.gn.Right )
+							this.fr.SetMode( false );
+					}
+				}
+				else
+				{
+
+					// Vertical step is ClientArea.Height + ButtonArea.Height + 10, e.g. 36 + 20 +
+					// 10 = 66. Horizontal step is ClientArea.Width + 25, the same gap
+					// ArrangeGroupHorizontal leaves between large icons.
+					itemHeight = this.hx.ClientArea.Height;
+					groupsHeight = this.hx.ButtonArea.Height;
+
+					groupsHeight = itemHeight + groupsHeight + 10;
+
+					itemHeight = this.hx.ClientArea.Width + 25;
+					fullItem = false;
+					// In full-item selection the client area already spans icon and caption, so
+					// one ClientArea is the whole step. Horizontal columns touch with no 25 px
+					// gap.
+					if( this.SelectionArea == SelectionArea.FullItem )
+					{
+						fullItem = true;
+						groupsHeight = this.hx.ClientArea.Height;
+						itemHeight = itemHeight - 25;
+					}
+
+					foreach( ButtonBarItem item in this.ig.Items )
+					{
+						if( !hori )
+						{
+							// Only the client area is shifted. ButtonArea and IconArea are rebuilt
+							// from it with the offsets the arrange methods use: caption 2 below
+							// the client area, or icon 5 below its top and caption 2 below the
+							// icon.
+							item.ClientArea_Y = item.ClientArea_Y - groupsHeight;
+							if( !fullItem )
+								item.ButtonArea_Y = item.ClientArea.Bottom + 2;
+							else
+							{
+								item.IconArea_Y = item.ClientArea.Y + 5;
+								item.ButtonArea_Y = item.IconArea.Bottom + 2;
+							}
+						}
+						else
+						{
+							item.ClientArea_X = item.ClientArea_X - itemHeight;
+							if( !fullItem )
+								item.ButtonArea_X = item.ButtonArea_X - itemHeight;
+							else
+							{
+								item.ButtonArea_X = item.ClientArea.Left;
+								item.IconArea_X = item.IconArea_X - itemHeight;
+							}
+						}
+					}
+
+					Invalidate( this.gn );
+
+					if( pimItem != null )
+					{
+						if( this.hx.Index < pimItem.Index )
+							this.hx = pimItem;
+					}
+					if( this.hx != null )
+					{
+						if( this.hx.Index > 0 )
+						{
+							if( !this.fo.Enabled )
+								this.fo.SetMode( true );
+						}
+					}
+
+					// The caption box is measured here, since it lies past the icon's client area.
+					if( !hori )
+					{
+						if( iterItem.ButtonArea.Bottom < this.gn.Bottom )
+							this.fr.SetMode( false );
+					}
+					else
+					{
+						if( iterItem.ButtonArea.Right < this.gn.Right )
+							this.fr.SetMode( false );
+					}
+				}
+			}
+			catch
+			{
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the ImageList that contains the Image objects used by the ButtonBarGroup objects and ButtonBarItem objects with small icons.
+		/// </summary>
+		[Description( "The ImageList that contains the Image objects used by the ButtonBarGroup objects and ButtonBarItem objects with small icons." )]
+		[DefaultValue( null )]
+		public ImageList SmallImageList
+		{
+			get
+			{
+				return this.gi;
+			}
+			set
+			{
+				// The layout is refreshed only when a different list is assigned.
+				if( this.gi != value )
+				{
+					this.gi = value;
+					RefreshLayout( false );
+				}
+			}
+		}
+
+		/// <summary>
+		/// Indicates the location of the scroll buttons in the ButtonBar.
+		/// </summary>
+		[Description( "Indicates the location of the scroll buttons in the ButtonBar." )]
+		[DefaultValue( ScrollLocation.ItemsLevel )]
+		public ScrollLocation ScrollLocation
+		{
+			get
+			{
+				return this.gj;
+			}
+			set
+			{
+				if( this.gj != value )
+				{
+					// fr and fo get the same reset, with the new location, before the layout pass
+					// runs.
+					this.gj = value;
+					this.fr.SetMode( true );
+					this.fr.Bounds = Rectangle.Empty;
+					this.fr.ScrollLocation = value;
+					this.fo.SetMode( true );
+					this.fo.Bounds = Rectangle.Empty;
+					this.fo.ScrollLocation = value;
+					RefreshLayout( true );
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the ImageList that contains the Image objects to use when displaying ButtonBarItems as large icons in the ButtonBar.
+		/// </summary>
+		[Description( "The ImageList that contains the Image objects to use when displaying ButtonBarItems as large icons in the ButtonBar." )]
+		[DefaultValue( null )]
+		public ImageList LargeImageList
+		{
+			get
+			{
+				return this.gk;
+			}
+			set
+			{
+				if( this.gk != value )
+				{
+					this.gk = value;
+					RefreshLayout( false );
+				}
+			}
+		}
+
+		/// <summary>
+		/// Order of precedence: iq, the group's Icon, its Image, the small list's size, then 16x16.
+		/// Groups use small-icon sizes in every view. A value equal to Size.Empty counts as unset.
+		/// </summary>
+		private Size GetGroupImageSize( ButtonBarGroup group )
+		{
+			if( this.iq != Size.Empty )
+				return this.iq;
+			else if( group.Icon != null )
+				return group.Icon.Size;
+			else if( group.Image != null )
+				return group.Image.Size;
+			else if( this.gi != null )
+				return this.gi.ImageSize;
+			else
+				return new Size( 16, 16 );
+		}
+
+		/// <summary>
+		/// Large icons use ir, Icon, Image, gk, then 32x32. Every other view uses the small-icon
+		/// chain.
+		/// </summary>
+		private Size GetItemImageSize( ButtonBarItem item )
+		{
+			if( item.Group.View == ButtonBarView.LargeIcons )
+			{
+				if( this.ir != Size.Empty )
+					return this.ir;
+				else if( item.Icon != null )
+					return item.Icon.Size;
+				else if( item.Image != null )
+					return item.Image.Size;
+				else if( this.gk != null )
+					return this.gk.ImageSize;
+				else
+					return new Size( 32, 32 );
+			}
+			else
+			{
+				if( this.iq != Size.Empty )
+					return this.iq;
+				else if( item.Icon != null )
+					return item.Icon.Size;
+				else if( item.Image != null )
+					return item.Image.Size;
+				else if( this.gi != null )
+					return this.gi.ImageSize;
+				else
+					return new Size( 16, 16 );
+			}
+		}
+
+		/// <summary>
+		/// Height is the taller of font height (truncated) and icon height, plus 6. Example: 13 px
+		/// font and 16 px icon give 22. Focused groups add jv.
+		/// </summary>
+		private int MeasureGroupHeight( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle innerStyle )
+		{
+			int height;
+			ButtonBarFormatStyle f1 = innerStyle.GetStyle(group.FormatStyle);
+			if( ( group.itemState & ItemState.Focus ) != 0 )
+				f1 = f1.GetStyle(jv);
+			Font ft1 = f1.GetFont(this.Font);
+			height = (int)ft1.GetHeight( g );
+			int size1 = GetGroupImageSize(group).Height;
+			if( size1 > height )
+				height = size1;
+			return height + 6;
+		}
+
+		/// <summary>
+		/// Same rule with the font of innerStyle, e.g. a 32 px icon gives 38.
+		/// </summary>
+		private int MeasureItemHeight( Graphics g, ButtonBarItem item, ButtonBarFormatStyle innerStyle )
+		{
+            int height;
+
+            Font ft1 = innerStyle.GetFont(this.Font);
+			height = (int)ft1.GetHeight( g );
+			int size1 = GetItemImageSize(item).Height;
+			if( size1 > height )
+				height = size1;
+            return height + 6;
+		}
+
+		private void ArrangeGroupHorizontal( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
+		{
+			ButtonBarFormatStyle f1, f2, f3 = null;
+			f1 = backStyle.GetStyle(js);
+			f2 = f1.GetStyle(group.ItemsFormatStyle);
+			StringFormat sf1 = new StringFormat();
+			sf1.Alignment = StringAlignment.Center;
+			sf1.LineAlignment = StringAlignment.Center;
+			int maxX, maxWidth, maxHeight;
+			int currY = this.gn.Top;
+			Font ft1 = null;
+			if( this.hx == null || !this.hx.Visible )
+			{
+				this.hx = ByFirstVisibleItem(this.ig);
+				maxX = this.gn.Left;
+			}
+			else
+			{
+				maxX = this.hx.ClientArea.Left;
+			}
+
+			if( this.hx == null )
+				return;
+
+			int size1, size2;
+			Size size;
+			int wid, currWidth;
+			ButtonBarItem item;
+			Rectangle rect1, rect2;
+			int maxWidth1;
+			ArrayList list1;
+			int size3;
+			ButtonBarItem tempItem;
+			Font ft;
+			int currPos;
+			ButtonBarItem item1;
+			Font ft2;
+			int maxX1, currY1;
+			if( group.View == ButtonBarView.LargeIcons )
+			{
+				size2 = 32;
+				maxHeight = 32;
+				maxWidth = (int)f2.GetFont(this.Font).GetHeight( g );
+				// Vertical centring of icon + 3 + two caption lines, e.g. (100 - (32 + 3 + 26)) /
+				// 2 = 19.
+				currY = ( this.gn.Height - ( maxHeight + 3 + maxWidth * 2 ) ) / 2;
+				maxX = this.gn.Left + 12;
+				for( size1 = this.hx.Index; size1 < group.Items.Count; size1++ )
+				{
+					item = group.Items[size1];
+					if( item.Visible )
+					{
+						f3 = f2.GetStyle(item.FormatStyle);
+						ft1 = f3.GetFont(this.Font);
+						size = GetItemImageSize( item );
+						size2 = size.Width;
+						maxHeight = size.Height;
+
+						rect1 = new Rectangle( maxX, currY, size2, maxHeight );
+						rect1.Inflate( 2, 2 );
+						item.ClientArea = rect1;
+						// Caption box is 10 px wider than the client area on each side. Its height
+						// is the wrapped text height + 6.
+						rect2 = new Rectangle( rect1.Left - 10, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.gn.Bottom - item.ClientArea.Bottom );
+						rect2.Height = (int)g.MeasureString(item.Text, ft1, rect2.Width, sf1 ).Height + 6;
+
+						item.ButtonArea = rect2;
+
+						maxX = maxX + item.ClientArea.Width + 25;
+					}
+				}
+
+				// Items before hx go leftward from hx's caption box. Their caption boxes are not
+				// measured and run down to gn.Bottom.
+				if( this.hx.Index > 0 )
+				{
+					maxX = this.hx.ButtonArea.Left - 5;
+					for( maxWidth1 = this.hx.Index - 1; maxWidth1 >= 0; maxWidth1-- )
+					{
+						item = group.Items[maxWidth1];
+						if( item.Visible )
+						{
+							Size size4 = GetItemImageSize( item );
+							size3 = size4.Width + 4;
+							maxHeight = size4.Height;
+							maxX = maxX - ( size3 + 20 );
+
+							Rectangle rect3 = new Rectangle( maxX + 10, currY, size3, maxHeight );
+							rect3.Inflate( 0, 2 );
+							item.ClientArea = rect3;
+							Rectangle rect4 = new Rectangle( maxX, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.gn.Bottom - item.ClientArea.Bottom );
+							item.ButtonArea = rect4;
+
+							maxX = rect3.Left - 15;
+						}
+					}
+				}
+			}
+			else
+			{
+				sf1.FormatFlags |= StringFormatFlags.NoWrap;
+				maxWidth1 = 0;
+				list1 = new ArrayList();
+				for( size3 = this.hx.Index; size3 < group.Items.Count; size3++ )
+				{
+					tempItem = group.Items[size3];
+					if( tempItem.Visible )
+					{
+						f3 = f2.GetStyle(tempItem.FormatStyle);
+						size = GetItemImageSize( tempItem );
+						// Width is icon + 9, plus text + 3 when there is text, e.g. 16 + 9 + 40 +
+						// 3 = 68.
+						currWidth = size.Width + 9;
+						if( tempItem.Text.Length > 0 )
+						{
+							ft = f3.GetFont(this.Font);
+							currWidth += (int)g.MeasureString( tempItem.Text, ft, 0, sf1 ).Width + 3;
+						}
+						tempItem.buttonWidth = 0;
+						wid = this.MeasureItemHeight( g, tempItem, f3 );
+						// When an item would cross gn.Bottom, the column closes and a new one
+						// starts one column width to the right. Every item in the closed column
+						// gets the column's widest width.
+						if( wid + currY > this.gn.Bottom )
+						{
+							maxX += maxWidth1;
+							currY = this.gn.Top;
+							foreach( ButtonBarItem iter in list1 )
+							{
+								iter.ButtonWidth = maxWidth1;
+							}
+							maxWidth1 = currWidth;
+							list1.Clear();
+						}
+						if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
+						tempItem.ClientArea = new Rectangle( maxX, currY, currWidth, wid );
+						currY = currY + wid;
+						list1.Add( tempItem );
+
+						// A derived style is disposed only when GetStyle returned a new object. f2
+						// is still in use.
+						if( f3 != f2 )
+							f3.Dispose();
+						f3 = null;
+					}
+				}
+
+				foreach( ButtonBarItem iter in list1 )
+				{
+					iter.ButtonWidth = maxWidth1;
+				}
+
+				list1.Clear();
+
+				if( this.hx.Index > 0 )
+				{
+					maxWidth1 = 0;
+					currY = this.gn.Bottom;
+					maxX = this.gn.Left;
+					for( currPos = this.hx.Index - 1; currPos >= 0; currPos-- )
+					{
+						item1 = group.Items[currPos];
+						if( item1.Visible )
+						{
+							f3 = f2.GetStyle(item1.FormatStyle);
+							size = GetItemImageSize( item1 );
+							currWidth = size.Width + 9;
+							if( item1.Text.Length > 0 )
+							{
+								ft2 = f3.GetFont(this.Font);
+								currWidth += (int)g.MeasureString( item1.Text, ft2, 0, sf1 ).Width + 3;
+							}
+							if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
+							item1.buttonWidth = 0;
+							wid = this.MeasureItemHeight( g, item1, f3 );
+							currY = currY - wid;
+							item1.ClientArea = new Rectangle( maxX, currY, currWidth, wid );
+							list1.Add( item1 );
+                            // The check assumes the next item is as tall as this one. The column
+                            // closes once another item of that height would cross gn.Top.
+                            if (currY - wid < this.gn.Top)
+                            {
+                                maxX -= maxWidth1;
+                                maxX1 = currY - this.gn.Top;
+                                foreach (ButtonBarItem iter in list1)
+                                {
+                                    iter.ButtonWidth = maxWidth1;
+                                    // A closed column is moved left by its own width and up by its
+                                    // unused top space, so it starts at gn.Top. Columns before hx
+                                    // therefore pile up leftward from gn.Left.
+                                    iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
+                                    iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(maxX1);
+                                }
+                                currY = this.gn.Bottom;
+                                maxWidth1 = 0;
+                                list1.Clear();
+                            }
+
+							if( f3 != f2 )
+								f3.Dispose();
+							f3 = null;
+						}
+					}
+				}
+
+				currY1 = currY - this.gn.Top;
+				foreach( ButtonBarItem iter in list1 )
+				{
+					iter.ButtonWidth = maxWidth1;
+					iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
+					iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(currY1);
+				}
+				list1.Clear();
+			}
+
+			// Styles are released in reverse order of creation, each only if it differs from its
+			// parent.
+			if( f2 != f1 )
+				f2.Dispose();
+			if( f1 != backStyle )
+				f1.Dispose();
+			
+		}
+
+		private void ArrangeGroupFullItemSelection( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
+		{
+			ButtonBarFormatStyle groupFormat = backStyle.GetStyle(js);
+			ButtonBarFormatStyle innerStyle = groupFormat.GetStyle(group.ItemsFormatStyle);
+			ButtonBarFormatStyle itemStyle;
+			int maxY = this.gn.Top;
+			int maxHeight;
+			int maxWidth;
+			Size size;
+			int maxX = this.gn.Left;
+
+			if( this.hx == null || !this.hx.Visible )
+			{
+				this.hx = ByFirstVisibleItem(this.ig);
+			}
+
+			int wid, hei;
+			if( this.gk != null )
+			{
+				wid = this.gk.ImageSize.Width;
+				hei = this.gk.ImageSize.Height;
+			}
+			else
+			{
+				wid = 32;
+				hei = 32;
+			}
+
+			if( this.hx == null )
+				return;
+
+			int cenetedX;
+			StringFormat sf1 = new StringFormat();
+			sf1.Alignment = StringAlignment.Center;
+			sf1.FormatFlags |= StringFormatFlags.FitBlackBox;
+
+			int size3;
+			Font tempFont;
+			Rectangle tempRect;
+			int size4;
+			ButtonBarItem iter;
+			Font font;
+			Rectangle tempVisibleRect;
+			int size2, minX;
+			ButtonBarItem item1;
+			Font ft1;
+			if( this.il == ButtonBarOrientation.Vertical )
+			{
+				maxWidth = this.gn.Width;
+				for( size3 = this.hx.Index; size3 < group.Items.Count; size3++ )
+				{
+					item1 = group.Items[size3];
+					if( item1.Visible )
+					{
+						itemStyle = innerStyle.GetStyle(item1.FormatStyle);
+						size = GetItemImageSize(item1);
+						wid = size.Width;
+						hei = size.Height;
+						cenetedX = ( maxWidth - wid ) / 2;
+						ft1 = itemStyle.GetFont(this.Font);
+
+						tempRect = new Rectangle( maxX, maxY + hei + 7, maxWidth, (int)( ft1.GetHeight(g) ) );
+						tempRect.Height = (int)g.MeasureString(item1.Text, ft1, tempRect.Width, sf1 ).Height;
+						tempRect.Width = tempRect.Width + 1;
+						tempRect.X = maxX + ( maxWidth - tempRect.Width )/2;
+						item1.ButtonArea = tempRect;
+
+						// Client area runs from the item top to 5 px below the caption. Example:
+						// top 0, 32 px icon, caption at 39 and 15 high gives a height of 59.
+						maxHeight = item1.ButtonArea.Bottom + 5 - maxY;
+
+						item1.ClientArea = new Rectangle( maxX, maxY, maxWidth, maxHeight );
+						item1.IconArea = new Rectangle( cenetedX, maxY + 5, wid, hei );
+						maxY = item1.ClientArea.Bottom;
+
+						if( itemStyle != innerStyle )
+							itemStyle.Dispose();
+						itemStyle = null;
+					}
+				}
+
+				if( this.hx.Index > 0 )
+				{
+					maxY = this.hx.ClientArea.Top;
+					for( size4 = this.hx.Index - 1; size4 >= 0; size4-- )
+					{
+						iter = group.Items[size4];
+						if( iter.Visible )
+						{
+							itemStyle = innerStyle.GetStyle(iter.FormatStyle);
+							size = GetItemImageSize(iter);
+							wid = size.Width;
+							hei = size.Height;
+							cenetedX = ( maxWidth - wid ) / 2;
+							font = itemStyle.GetFont(this.Font);
+							tempVisibleRect = new Rectangle( maxX, 0, maxWidth, (int)font.GetHeight( g ) );
+							tempVisibleRect.Size = g.MeasureString( iter.Text, font, tempVisibleRect.Width, sf1 ).ToSize();
+							tempVisibleRect.Width = tempVisibleRect.Width + 1;
+							tempVisibleRect.X = maxX + ( maxWidth - tempVisibleRect.Width ) / 2;
+							iter.ButtonArea = tempVisibleRect;
+
+							// Height is caption + icon + 12, i.e. 5 above the icon, 2 between icon
+							// and caption, 5 below. This matches the forward pass, e.g. 32 icon
+							// and 15 caption give 59.
+							maxHeight = iter.ButtonArea.Height + hei + 12;
+							maxY = maxY - maxHeight;
+							iter.ClientArea = new Rectangle( maxX, maxY, maxWidth, maxHeight );
+							iter.IconArea = new Rectangle( cenetedX, maxY + 5, wid, hei );
+							iter.ButtonArea_Y = iter.IconArea.Bottom + 2;
+
+							if( itemStyle != innerStyle )
+								itemStyle.Dispose();
+							itemStyle = null;
+						}
+					}
+
+				}
+			}
+			else
+			{
+				// maxY is reused as two lines of caption height. `height` is the shared icon top,
+				// centred from the list-wide size before any per-item size is read. Example: gn
+				// 100 high, 13 px font, 32 px icon gives gn.Top + (100 - 32 - 26) / 2 = gn.Top +
+				// 21.
+				maxHeight = this.gn.Bottom - this.gn.Top;
+				maxY = (int)innerStyle.GetFont( this.Font ).GetHeight(g) * 2;
+
+				int height = this.gn.Top;
+				height += (maxHeight - hei - maxY )/2;
+				for( size2 = this.hx.Index; size2 < group.Items.Count; size2++ )
+				{
+					iter = group.Items[size2];
+					if( iter.Visible )
+					{
+						itemStyle = innerStyle.GetStyle(iter.FormatStyle);
+						size = GetItemImageSize(iter);
+						wid = size.Width;
+						hei = size.Height;
+						// Each column is the icon plus 12 px on each side, and the caption starts
+						// 4 px below the icon.
+						maxWidth = wid + 24;
+						cenetedX = ( maxWidth - wid ) / 2 + maxX;
+						ft1 = itemStyle.GetFont(this.Font);
+
+						tempVisibleRect = new Rectangle( maxX, height + hei + 4, maxWidth, (int)( ft1.GetHeight( g )));
+						tempVisibleRect.Height = (int)g.MeasureString(iter.Text, ft1, tempVisibleRect.Width, sf1 ).Height;
+						iter.ButtonArea = tempVisibleRect;
+
+						iter.ClientArea = new Rectangle( maxX, gn.Y, maxWidth, maxHeight );
+
+						iter.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
+						maxX = iter.ClientArea.Right;
+
+						if( itemStyle != innerStyle )
+							itemStyle.Dispose();
+						itemStyle = null;
+
+					}
+				}
+
+				if( this.hx.Index > 0 )
+				{
+					maxX = this.hx.ClientArea.Left;
+					for( minX = this.hx.Index - 1; minX >= 0; minX-- )
+					{
+						item1 = group.Items[minX];
+						if( item1.Visible )
+						{
+							itemStyle = innerStyle.GetStyle(item1.FormatStyle);
+							size = GetItemImageSize(item1);
+							wid = size.Width;
+							hei = size.Height;
+							maxWidth = wid + 24;
+							maxX = maxX - maxWidth;
+							cenetedX = ( maxWidth - wid ) / 2 + maxX;
+							tempFont = itemStyle.GetFont(this.Font);
+
+							tempRect = new Rectangle( maxX, height + hei + 4, maxWidth, (int)( tempFont.GetHeight( g )));
+							tempRect.Height = (int)g.MeasureString(item1.Text, tempFont, tempRect.Width, sf1 ).Height;
+							item1.ButtonArea = tempRect;
+
+							item1.ClientArea = new Rectangle( maxX, gn.Y, maxWidth, maxHeight );
+
+							item1.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
+
+							if( itemStyle != innerStyle )
+								itemStyle.Dispose();
+							itemStyle = null;
+
+						}
+					}
+				}
+			}
+
+			if( innerStyle != groupFormat )
+				innerStyle.Dispose();
+			if( groupFormat != backStyle )
+				groupFormat.Dispose();
+		}
+
+		/// <summary>
+		/// Container groups are skipped. Large icons with full-item selection and horizontal bars
+		/// each have their own method. Otherwise items stack vertically.
+		/// </summary>
+		private void ArrangeGroup( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
+		{
+			if( group == null || group.Container )
+				return;
+
+			ButtonBarFormatStyle f1 = backStyle.GetStyle(js);
+			ButtonBarFormatStyle f2 = f1.GetStyle(group.FormatStyle);
+			ButtonBarFormatStyle f3, f4;
+			if( group.Items.Count > 0 && group.Visible )
+			{
+				if( ( group.View == ButtonBarView.LargeIcons ) && ( this.jk == SelectionArea.FullItem ) )
+				{
+					ArrangeGroupFullItemSelection( g, group, backStyle );
+					return;
+				}
+
+				if( this.Orientation == ButtonBarOrientation.Horizontal )
+				{
+					ArrangeGroupHorizontal( g, group, backStyle );
+					return;
+				}
+
+				int maxX;
+				// Layout starts at hx's top when hx is visible, else at gn.Top.
+				if( this.hx == null || !this.hx.Visible )
+				{
+					this.hx = ByFirstVisibleItem(this.ig);
+					maxX = this.gn.Top;
+				}
+				else
+				{
+					maxX = this.hx.ClientArea.Top;
+				}
+
+				if( this.hx == null )
+					return;
+
+				Font ft1;
+				int hei;
+                if (group.View == ButtonBarView.SmallIcons)
+                {
+					StringFormat sf1 = new StringFormat();
+					sf1.FormatFlags |= StringFormatFlags.NoWrap;
+
+					int maxWidth, fnt1;
+					int wid;
+					for( maxWidth = this.hx.Index; maxWidth < group.Items.Count; maxWidth++ )
+					{
+						ButtonBarItem number = group.Items[maxWidth];
+						if( number.Visible )
+						{
+							f4 = f2.GetStyle(number.FormatStyle);
+							f3 = f4.GetStyle(ju);
+							fnt1 = GetItemImageSize(number).Width + 9;
+							if( number.Text.Length > 0 )
+							{
+								ft1 = f3.GetFont(this.Font);
+								fnt1 = fnt1 + (int)g.MeasureString(number.Text, ft1, 0, sf1 ).Width + 3;
+							}
+							number.buttonWidth = fnt1;
+							hei = this.MeasureItemHeight( g, number, f4 );
+
+							number.ClientArea = new Rectangle( this.gn.Left, maxX, this.gn.Width, hei );
+							
+							maxX = maxX + hei;
+
+							if( f3 != f4 )
+								f3.Dispose();
+							if( f4 != f2 )
+								f4.Dispose();
+							f4 = null;
+						}
+					}
+
+					// Items before hx stack upward from hx's top, one measured height each.
+					if( this.hx.Index > 0 )
+					{
+						maxX = this.hx.ClientArea.Top;
+						for( wid = this.hx.Index - 1; wid >= 0; wid-- )
+						{
+							ButtonBarItem size = group.Items[wid];
+							if( size.Visible )
+							{
+								f4 = f2.GetStyle(size.FormatStyle);
+								maxWidth = GetItemImageSize(size).Width + 9;
+								if( size.Text.Length > 0 )
+								{
+									ft1 = f4.GetFont(this.Font);
+									maxWidth = maxWidth + (int)g.MeasureString( size.Text, ft1, 0, sf1 ).Width + 3;
+								}
+								size.buttonWidth = maxWidth;
+								int hei2 = this.MeasureItemHeight( g, size, f4 );
+								maxX = maxX - hei2;
+								size.ClientArea = new Rectangle( this.gn.Left, maxX, this.gn.Width, hei2 );
+
+								if( f4 != f2 )
+									f4.Dispose();
+								f4 = null;
+
+							}
+						}
+
+						sf1.Dispose();
+					}
+				}
+				else if( group.View == ButtonBarView.LargeIcons )
+				{
+					int size2;
+					if( this.gk != null )
+					{
+						hei = this.gk.ImageSize.Width;
+						size2 = this.gk.ImageSize.Height;
+					}
+					else
+					{
+						hei = 32;
+						size2 = 32;
+					}
+					int hei2 = ( this.gm.Width - hei ) / 2;
+					// The +2 cancels the Inflate(2, 2) below, so hx keeps its earlier
+					// ClientArea.Top. From gn.Top, +10 leaves an 8 px top margin.
+					if( maxX == this.gn.Top )
+						maxX += 10;
+					else
+						maxX += 2;
+
+					StringFormat sf1 = new StringFormat();
+					sf1.Alignment = StringAlignment.Center;
+					sf1.FormatFlags = StringFormatFlags.FitBlackBox;
+
+					ButtonBarItem tempVisibleItem;
+					Rectangle rect1, rect2;
+					Size size1 = Size.Empty;
+
+					int hei1;
+					for( hei1 = this.hx.Index; hei1 < group.Items.Count; hei1++ )
+					{
+						tempVisibleItem = group.Items[hei1];
+						if( tempVisibleItem.Visible )
+						{
+							f4 = f2.GetStyle(tempVisibleItem.FormatStyle);
+
+							size1 = GetItemImageSize( tempVisibleItem );
+							hei = size1.Width;
+							size2 = size1.Height;
+
+							hei2 = ( this.gm.Width - hei ) / 2;
+
+							rect1 = new Rectangle( hei2, maxX, hei, size2 );
+							rect1.Inflate( 2, 2 );
+							tempVisibleItem.ClientArea = rect1;
+
+							ft1 = f4.GetFont(this.Font);
+							rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.gn.Width, (int)ft1.GetHeight(g) );
+							rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
+							rect2.X = this.gn.Left + ( this.gn.Width - rect2.Width ) / 2;
+							// The caption box starts at ClientArea.Bottom + 5 - 3, which is 2 px
+							// below the icon area. Updationgroups relies on that 2 px when it
+							// re-places ButtonArea_Y.
+							rect2.Inflate( 3, 3 );
+							tempVisibleItem.ButtonArea = rect2;
+
+							maxX = tempVisibleItem.ButtonArea.Bottom + 10;
+
+							if( f4 != f2 )
+								f4.Dispose();
+							f4 = null;
+						}
+					}
+
+					if( this.hx.Index > 0 )
+					{
+						maxX = this.hx.ClientArea.Top;
+						for( int size = this.hx.Index - 1; size >= 0; size-- )
+						{
+							tempVisibleItem = group.Items[size];
+							if( tempVisibleItem.Visible )
+							{
+								f4 = f2.GetStyle( tempVisibleItem.FormatStyle );
+								Size size3 = GetItemImageSize( tempVisibleItem );
+								hei = size3.Width;
+								size2 = size3.Height;
+
+								hei2 = ( this.gm.Width - hei ) / 2;
+
+								rect1 = new Rectangle( hei2, maxX, hei, size2 );
+								rect1.Inflate( 2, 2 );
+								tempVisibleItem.ClientArea = rect1;
+
+								ft1 = f4.GetFont(this.Font);
+								rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.gn.Width, (int)ft1.GetHeight(g) );
+								rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
+								rect2.X = this.gn.Left + ( this.gn.Width - rect2.Width ) / 2;
+								rect2.Inflate( 3, 3 );
+								tempVisibleItem.ButtonArea = rect2;
+								
+								// Backward step is 10 + caption + client height. The caption is
+								// then placed right at the client area's bottom.
+								maxX = maxX - ( 10 + tempVisibleItem.ButtonArea.Height  + tempVisibleItem.ClientArea.Height );
+								tempVisibleItem.ClientArea_Y = maxX;
+								tempVisibleItem.ButtonArea_Y = tempVisibleItem.ClientArea.Bottom;
+
+								if( f4 != f2 )
+									f4.Dispose();
+								f4 = null;
+							}
+						}
+
+					}
+				}
+			}
+			if( f2 != f1 )
+				f2.Dispose();
+			if( f1 != backStyle )
+				f1.Dispose();
+		}
+
+		/// <summary>
+		/// Walks hs from the end and stops at the first selected group, so only groups after it get
+		/// headers. With none selected, every group gets one. Headers stack leftward from gm.Right,
+		/// each as wide as its measured height.
+		/// </summary>
+		private void ArrangeGroups( Graphics g, ButtonBarFormatStyle backStyle )
+		{
+			int curr_y = this.gm.Top;
+			int posX = this.gm.Right;
+			int height = this.gm.Height;
+			int maxWidth;
+			int min = this.hs.Count - 1;
+			// A hidden group gets an empty rectangle, and its container control is hidden.
+			while( min >= 0 )
+			{
+				ButtonBarGroup iter = this.hs[min];
+				if( iter.Selected )
+					break;
+				if( iter.Visible )
+				{
+					maxWidth = this.MeasureGroupHeight( g, iter, backStyle );
+					posX -= maxWidth;
+					Rectangle rect1 = new Rectangle( posX, curr_y, maxWidth, height );
+					iter.ViewRectangle = rect1;
+					// A container control is created on first need and gets its parent only once.
+					// It is hidden here whatever its state.
+					if( iter.Container )
+					{
+						gp = true;
+						if( iter.ContainerControl == null )
+							AddContainers( iter );
+						ButtonBarContainerControl grp = iter.ContainerControl;
+						if( grp.parentControl == null )
+						{
+							grp.parentControl = this;
+							grp.parentGroup = iter;
+						}
+						grp.Visible = false;
+					}
+				}
+				else
+				{
+					if( iter.ContainerControl != null )
+						iter.ContainerControl.Visible = false;
+					iter.ViewRectangle = Rectangle.Empty;
+				}
+				min--;
+			}
+			// gn ends where the headers begin, e.g. gm.Right 200 with two 22 px headers and
+			// gn.Left 0 gives a width of 156.
+			gn.Width = posX - gn.Left;
+		}
+
+		private void ArrangeGroupsVertical( Graphics g, ButtonBarFormatStyle backStyle )
+		{
+			int curr_Bottom = this.gm.Bottom;
+			int height = 0;
+			int min = this.hs.Count - 1;
+			while( min >= 0 )
+			{
+				ButtonBarGroup iter = this.hs[min];
+				if( iter.Selected )
+					break;
+				if( iter.Visible )
+				{
+					height = this.MeasureGroupHeight( g, this.hs[min], backStyle );
+					curr_Bottom -= height;
+					Rectangle rect1 = new Rectangle( this.gm.Left, curr_Bottom, this.gm.Width, height );
+					this.hs[min].ViewRectangle = rect1;
+					if( iter.Container )
+					{
+						gp = true;
+						if( iter.ContainerControl == null )
+							AddContainers( iter );
+						ButtonBarContainerControl grp = iter.ContainerControl;
+                        if (grp.parentControl == null)
+                        {
+                            grp.parentControl = this;
+                            grp.parentGroup = iter;
+                        }
+						grp.Visible = false;
+					}
+				}
+				else
+                {
+					if( iter.ContainerControl != null )
+						iter.ContainerControl.Visible = false;
+                    this.hs[min].ViewRectangle = Rectangle.Empty;
+                }
+				min--;
+			}
+
+			// Same rule bottom-up, e.g. gm.Bottom 300 with two 22 px headers gives gn a bottom of
+			// 256.
+			gn.Height = curr_Bottom - gn.Top;
+		}
+
+		/// <summary>
+		/// Gets or sets a value indicating whether the header of the groups are visible.
+		/// </summary>
+		[Description( "Gets or sets a value indicating whether the header of the groups are visible." )]
+		[DefaultValue( true )]
+		public bool HeaderGroupVisible
+		{
+			get
+			{
+				return go;
+			}
+			set
+			{
+				if( go != value )
+				{
+					go = value;
+					RefreshLayout( false );
+				}
+			}
+		}
+	}
+}

@@ -1,0 +1,1188 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Security;
+using System.Security.Permissions;
+using System.Windows.Forms;
+using Janus.Windows.ButtonBar.Design;
+using Janus.Windows.ButtonBar.Internal;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+namespace Janus.Windows.ButtonBar
+{
+	public partial class ButtonBar : Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	{
+		private void a(Graphics graphics, ButtonBarGroup group)
+		{
+			// A Graphics is created only when the caller passes none, and only such a Graphics is
+			// disposed here.
+			bool ownsGraphics = false;
+			if (graphics == null)
+			{
+				graphics = CreateGraphics();
+				ownsGraphics = true;
+			}
+			// The previously highlighted group is un-highlighted before the new one is drawn.
+			if (gy != -1)
+			{
+				Rectangle bounds = hs[gy].Bounds;
+				if (!a(ThemedArea.Groups))
+					this.a(graphics, bounds);
+				else
+				{
+					Invalidate(bounds);
+					Update();
+				}
+			}
+			if (group == null)
+				gy = -1;
+			else
+			{
+				gy = group.lk;
+				this.a(graphics, group.Bounds);
+			}
+			if (!ownsGraphics)
+				return;
+			graphics.Dispose();
+			graphics = null;
+		}
+
+		private void a(Graphics graphics, ButtonBarItem item)
+		{
+			Rectangle bounds;
+			if (gx != -1)
+			{
+				bounds = ig.Items[gx].c();
+				if (!a(ThemedArea.Items))
+				{
+					// The width is clipped so the inverted rectangle stops at the right edge of
+					// gn.
+					if (bounds.Right > gn.Right)
+						bounds.Width = gn.Right - bounds.Left;
+					this.a(graphics, bounds);
+				}
+				else
+				{
+					// In themed mode the highlight is removed by repainting instead of by
+					// re-inverting, and gx is cleared before that repaint.
+					gx = -1;
+					Invalidate(bounds);
+					Update();
+				}
+			}
+			if (item == null)
+			{
+				gx = -1;
+				return;
+			}
+			gx = item.ms;
+			bounds = item.c();
+			if (bounds.Right > gn.Right)
+				bounds.Width = gn.Right - bounds.Left;
+			this.a(graphics, bounds);
+		}
+
+		internal Brush s()
+		{
+			// The brush is created on first use at alpha 100 over the highlight colour. t()
+			// disposes it.
+			if (gz == null)
+				gz = new SolidBrush(Color.FromArgb(100, SystemColors.Highlight));
+			return gz;
+		}
+
+		/// <summary>
+		/// This resets all drag feedback once DoDragDrop returns.
+		/// </summary>
+		private void t()
+		{
+			if (gz != null)
+			{
+				gz.Dispose();
+				gz = null;
+			}
+			hb = false;
+			gy = -1;
+			gu = -1;
+			ha = true;
+			ib = null;
+			hw = null;
+			if (ic != null && !gg)
+				ic.nk = ItemState.Normal;
+			Invalidate();
+		}
+
+		private void a(Graphics graphics, Rectangle bounds)
+		{
+			bool ownsGraphics = false;
+			if (graphics == null)
+			{
+				graphics = CreateGraphics();
+				ownsGraphics = true;
+			}
+			if (!a(ThemedArea.Items))
+			{
+				bounds.Location = PointToScreen(bounds.Location);
+				// This XOR-style fill works in screen coordinates, so drawing the same rectangle
+				// twice restores it. The callers therefore erase the old highlight by drawing over
+				// it again.
+				ControlPaint.FillReversibleRectangle(bounds, Color.Empty);
+			}
+			else
+				graphics.FillRectangle(this.s(), bounds);
+			if (!ownsGraphics)
+				return;
+			graphics.Dispose();
+			graphics = null;
+		}
+
+		protected override void OnDragLeave(EventArgs e)
+		{
+			base.OnDragLeave(e);
+			if (id == DragMode.AutomaticNoMove || hd)
+				return;
+			if (gu != -1)
+			{
+				ButtonBarItem lastItem = i(ig);
+				if (il == ButtonBarOrientation.Horizontal && (ig.View == ButtonBarView.LargeIcons || lastItem == null))
+				{
+					// The marker strip is 15 px wide and centred on gu (gu-8 to gu+6). gu is
+					// clamped so the strip never starts before gn, so gu = gn.Left+3 becomes
+					// gn.Left+8.
+					if (gu - 8 < gn.Left)
+						gu = gn.Left + 8;
+					Invalidate(new Rectangle(gu - 8, gn.Top, 15, gn.Height));
+				}
+				else
+				{
+					if (gu - 8 < gn.Top)
+						gu = gn.Top + 8;
+					Invalidate(new Rectangle(gn.Left, gu - 8, gn.Width, 15));
+				}
+				gu = -1;
+			}
+			if (gx != -1)
+				this.a(null, (ButtonBarItem)null);
+			if (gy != -1)
+				this.a(null, (ButtonBarGroup)null);
+			if (fn.Enabled)
+			{
+				fn.Stop();
+				fn.Dispose();
+				gb = false;
+				gc = false;
+				ge = false;
+				gd = false;
+				gh = null;
+			}
+		}
+
+		private int c(int x, int y)
+		{
+			if (il == ButtonBarOrientation.Vertical)
+			{
+				// The far edge is tested first. The result is 2 within 10 px of the far edge when
+				// fr can scroll, 1 within 10 px of the near edge when fo can scroll, and -1
+				// otherwise.
+				if (y + 10 >= gn.Bottom && fr.c())
+					return 2;
+				if (y - 10 <= gn.Top && fo.c())
+					return 1;
+			}
+			else
+			{
+				if (x + 10 >= gn.Right && fr.c())
+					return 2;
+				if (x - 10 <= gn.Left && fo.c())
+					return 1;
+			}
+			return -1;
+		}
+
+		protected override void OnDragOver(DragEventArgs e)
+		{
+			// Every drag over the control is offered as a move.
+			e.Effect = DragDropEffects.Move;
+			base.OnDragOver(e);
+		}
+
+		private void d(int x, int y)
+		{
+			if (id == DragMode.AutomaticNoMove || hd)
+				return;
+			Point point = new Point(x, y);
+			if (!gn.Contains(point))
+			{
+				if (gb && fn.Enabled)
+				{
+					fn.Stop();
+					fn.Dispose();
+					gb = false;
+					gc = false;
+					ge = false;
+					gd = false;
+					gh = null;
+				}
+				ButtonBarGroup targetGroup = this.b(point.X, point.Y);
+				Graphics graphics = CreateGraphics();
+				this.a(graphics, (ButtonBarItem)null);
+				if (hw != null && id == DragMode.Automatic)
+				{
+					if (!Object.ReferenceEquals(targetGroup, ig) && targetGroup != null)
+					{
+						if (gy != targetGroup.lk)
+							this.a(graphics, targetGroup);
+						// Hovering over another group for 400 ms switches to it while dragging an
+						// item. Auto-scroll below uses a faster 100 ms tick.
+						fn.Interval = 400;
+						gh = targetGroup;
+						gc = true;
+						fn.Start();
+					}
+				}
+				else if (ib != null && !Object.ReferenceEquals(ib, targetGroup) && targetGroup != null)
+				{
+					if (targetGroup.lk != gy)
+						this.a(graphics, targetGroup);
+				}
+				else if (Object.ReferenceEquals(ib, targetGroup) && gy != -1)
+					this.a(graphics, (ButtonBarGroup)null);
+				graphics.Dispose();
+				graphics = null;
+				return;
+			}
+			if (hw != null && !ig.Container)
+			{
+				if (fn.Enabled && gc)
+				{
+					this.a(null, (ButtonBarItem)null);
+					fn.Stop();
+					fn.Dispose();
+					gb = false;
+					gc = false;
+					ge = false;
+					gd = false;
+					gh = null;
+				}
+				int scrollDirection = c(point.X, point.Y);
+				if (scrollDirection == 2)
+				{
+					if (!fn.Enabled)
+					{
+						this.a(null, (ButtonBarItem)null);
+						fn.Interval = 100;
+						ge = true;
+						gb = true;
+						fn.Start();
+					}
+				}
+				else if (scrollDirection == 1)
+				{
+					if (!fn.Enabled)
+					{
+						this.a(null, (ButtonBarItem)null);
+						fn.Interval = 100;
+						gd = true;
+						gb = true;
+						fn.Start();
+					}
+				}
+				else if (fn.Enabled)
+				{
+					gb = false;
+					gc = false;
+					ge = false;
+					gd = false;
+					fn.Stop();
+					fn.Dispose();
+				}
+				ButtonBarItem targetItem = this.a(point.X, point.Y);
+				ButtonBarItem lastItem = this.i(ig);
+				// When no item is under the point, the last item counts as the target only when
+				// the point lies past its end. Gaps between items give no target.
+				if (targetItem == null && lastItem != null)
+				{
+					targetItem = lastItem;
+					if (il == ButtonBarOrientation.Vertical)
+					{
+						if (point.Y < targetItem.b().Bottom)
+							targetItem = null;
+					}
+					else
+					{
+						int right = targetItem.b().Right;
+						if (ig.View == ButtonBarView.SmallIcons)
+							right = targetItem.c().Right;
+						if (point.X < right)
+							targetItem = null;
+					}
+				}
+				Graphics graphics = CreateGraphics();
+				if (gy != ig.lk)
+					this.a(graphics, ig);
+				if (targetItem != null && !Object.ReferenceEquals(targetItem, hw))
+				{
+					int bottom = targetItem.b().Bottom;
+					if (ig.View == ButtonBarView.SmallIcons || jk == SelectionArea.FullItem)
+						bottom = targetItem.c().Bottom;
+					if (gf == DragStyle.InvertedRect)
+					{
+						if (targetItem.ms != gx)
+							this.a(graphics, targetItem);
+					}
+					else if (bottom <= gn.Bottom)
+					{
+						int index = targetItem.ms;
+						// Dropping an item straight after itself in its own group changes nothing.
+						// No marker is drawn then unless the target is the last item, where the
+						// drop goes after it.
+						if (index != hw.ms + 1 || !Object.ReferenceEquals(ig, hw.mp.a()))
+						{
+							if (Object.ReferenceEquals(targetItem, lastItem))
+							{
+								if (il == ButtonBarOrientation.Vertical)
+								{
+									// The upper half of the last item inserts before it (hb
+									// false), and the lower half inserts after it (hb true). For
+									// example, Top 100 and bottom 120 give half 10, so y 110
+									// inserts before it.
+									int half = (bottom - targetItem.c().Top) / 2;
+									if (point.Y <= targetItem.c().Top + half)
+									{
+										hb = false;
+										this.a(graphics, index);
+									}
+									else
+									{
+										hb = true;
+										this.a(graphics, index);
+									}
+								}
+								else
+								{
+									int half = targetItem.c().Width / 2;
+									if (point.X <= targetItem.c().Left + half)
+									{
+										hb = false;
+										this.a(graphics, index);
+									}
+									else
+									{
+										hb = true;
+										this.a(graphics, index);
+									}
+								}
+							}
+							else
+							{
+								hb = false;
+								this.a(graphics, index);
+							}
+						}
+						else if (targetItem.ms == lastItem.ms)
+						{
+							hb = true;
+							this.a(graphics, index);
+						}
+						else if (gu != -1)
+							this.a(graphics, -1);
+					}
+				}
+				else
+				{
+					if (lastItem == null)
+						this.b(graphics, 0, false);
+					else if (DragStyle == DragStyle.Normal)
+						this.a(graphics, -1);
+					if (DragStyle == DragStyle.InvertedRect)
+						this.a(graphics, (ButtonBarItem)null);
+				}
+				graphics.Dispose();
+				return;
+			}
+			if (gy != -1)
+				this.a(null, (ButtonBarGroup)null);
+		}
+
+		private Boolean e(int x, int y)
+		{
+			Size dragSize = SystemInformation.DragSize;
+			// This is a box twice the system drag size, centred on the press point. Both hm and
+			// the point tested are screen coordinates from Cursor.Position. A drag starts only
+			// once the cursor leaves the box.
+			Rectangle dragBounds = new Rectangle(hm.X - dragSize.Width, hm.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
+			if (!dragBounds.Contains(x, y))
+				return true;
+			return false;
+		}
+
+		protected override void OnDragEnter(DragEventArgs e)
+		{
+			e.Effect = DragDropEffects.Move;
+			base.OnDragEnter(e);
+		}
+
+		protected override void OnQueryContinueDrag(QueryContinueDragEventArgs e)
+		{
+			// When the drag finishes or is cancelled, the dragged item returns to Normal. The
+			// exception is when it is the selected item and gg keeps it shown as selected.
+			if (e.Action != DragAction.Continue && hw != null)
+			{
+				if (!Object.ReferenceEquals(hw, ic) || !gg)
+					hw.nk = ItemState.Normal;
+				hl = null;
+				return;
+			}
+			base.OnQueryContinueDrag(e);
+			Point point = System.Windows.Forms.Cursor.Position;
+			point = PointToClient(point);
+			d(point.X, point.Y);
+			if (ha)
+			{
+				e.Action = DragAction.Cancel;
+				return;
+			}
+			// Escape erases the insertion marker, the item highlight and the group highlight
+			// before cancelling.
+			if (e.EscapePressed)
+			{
+				if (gu != -1)
+					this.a(null, -1);
+				if (gx != -1)
+					this.a(null, (ButtonBarItem)null);
+				if (gy != -1)
+					this.a(null, (ButtonBarGroup)null);
+				e.Action = DragAction.Cancel;
+			}
+		}
+
+		protected override void OnMouseLeave(EventArgs e)
+		{
+			base.OnMouseLeave(e);
+			this.e((ButtonBarItem)null);
+			g((ButtonBarGroup)null);
+		}
+
+		private void a(String toolTipText)
+		{
+			Form form = null;
+			UIPermission permission = new UIPermission(UIPermissionWindow.AllWindows);
+			// The assert covers only FindForm. RevertAssert in finally ends it even if FindForm
+			// throws.
+			permission.Assert();
+			try
+			{
+				form = FindForm();
+			}
+			finally
+			{
+				CodeAccessPermission.RevertAssert();
+			}
+			// The tooltip appears only when the control has no form or its form holds focus. The
+			// old ToolTip is disposed each time and a new one is built.
+			if (form == null || form.ContainsFocus)
+			{
+				if (hg)
+				{
+					if (hc != null)
+					{
+						hc.Dispose();
+						hc = null;
+					}
+					hc = new ToolTip();
+					hc.SetToolTip(this, toolTipText);
+				}
+			}
+		}
+
+		protected override void OnEnabledChanged(EventArgs e)
+		{
+			base.OnEnabledChanged(e);
+			if (Enabled)
+			{
+				fr.a(fr.c());
+				fo.a(fo.c());
+			}
+			else
+			{
+				// The scroll states are saved before both scroll controls are turned off.
+				hf = fr.c();
+				he = fo.c();
+				fr.a(false);
+				fo.a(false);
+			}
+			D();
+		}
+
+		[DefaultValue(true)]
+		[Description("Indicates whether a ToolTip is shown when the mouse passes over a group or item.")]
+		public Boolean ShowToolTips
+		{
+			get { return hg; }
+			set { hg = value; }
+		}
+
+		private void a(Cursor cursor)
+		{
+			if (cursor == null)
+			{
+				if (hj != null)
+				{
+					base.Cursor = hj;
+					hj = null;
+				}
+			}
+			else if (cursor != Cursor)
+			{
+				// Only the first overridden cursor is saved, so passing null always restores the
+				// cursor from before any override.
+				if (hj == null)
+					hj = Cursor;
+				base.Cursor = cursor;
+			}
+		}
+
+		protected override void OnMouseMove(MouseEventArgs e)
+		{
+			base.OnMouseMove(e);
+			// Dragging needs the left button, a press recorded in hm, and a DragMode other than
+			// Manual.
+			if (e.Button == MouseButtons.Left && hm != Point.Empty && id != DragMode.Manual)
+			{
+				Point cursorPosition = System.Windows.Forms.Cursor.Position;
+				if (this.e(cursorPosition.X, cursorPosition.Y))
+				{
+					if (hw != null)
+					{
+						// DoDragDrop blocks until the drop ends. AllowDrop is forced on for the
+						// drag and restored afterwards, and t() clears the drag feedback in
+						// between.
+						bool allowDrop = AllowDrop;
+						JNSN.a(this, true);
+						DoDragDrop(hw, DragDropEffects.All);
+						t();
+						JNSN.a(this, allowDrop);
+						hm = Point.Empty;
+						ha = false;
+						return;
+					}
+					if (ib != null && hk)
+					{
+						bool allowDrop = AllowDrop;
+						JNSN.a(this, true);
+						DoDragDrop(ib, DragDropEffects.All);
+						t();
+						JNSN.a(this, allowDrop);
+						hm = Point.Empty;
+						ha = false;
+					}
+				}
+				return;
+			}
+			if (gn.Contains(e.X, e.Y))
+			{
+				ButtonBarItem item = this.a(e.X, e.Y);
+				g((ButtonBarGroup)null);
+				if (item != null)
+				{
+					// While the left button is held, only the pressed item reacts to hover.
+					if (e.Button != MouseButtons.Left || Object.ReferenceEquals(item, hw))
+					{
+						if (item.Enabled && ig.Enabled)
+						{
+							this.a(item.Cursor);
+							// The tooltip is rebuilt only when the hovered item changes, so a
+							// still mouse does not recreate it.
+							if (item.ToolTipText != String.Empty && hh != item.ms)
+							{
+								hh = item.ms;
+								this.a(item.ToolTipText);
+							}
+							else if (hh != item.ms && hc != null)
+							{
+								hc.Dispose();
+								hc = null;
+								hh = -1;
+								hi = -1;
+							}
+							this.e(item);
+							return;
+						}
+					}
+				}
+				this.a((Cursor)null);
+				if (hc != null)
+				{
+					hc.Dispose();
+					hc = null;
+					hh = -1;
+					hi = -1;
+				}
+				this.e((ButtonBarItem)null);
+				return;
+			}
+			ButtonBarGroup group = this.b(e.X, e.Y);
+			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, ib)) && group.Enabled)
+			{
+				this.a(group.Cursor);
+				if (group.ToolTipText != String.Empty && hi != group.lk)
+				{
+					hi = group.lk;
+					this.a(group.ToolTipText);
+				}
+				else if (hi != group.lk && hc != null)
+				{
+					hc.Dispose();
+					hc = null;
+					hh = -1;
+					hi = -1;
+				}
+				g(group);
+			}
+			else
+			{
+				this.a((Cursor)null);
+				if (hc != null)
+				{
+					hc.Dispose();
+					hc = null;
+					hh = -1;
+					hi = -1;
+				}
+				g((ButtonBarGroup)null);
+			}
+			this.e((ButtonBarItem)null);
+		}
+
+		[Description("Indicates whether the user can drag groups to change their position in the ButtonBar.")]
+		[DefaultValue(true)]
+		public Boolean AllowDragGroups
+		{
+			get { return hk; }
+			set { hk = value; }
+		}
+
+		public void RenameItem(ButtonBarItem item)
+		{
+			Update();
+			// Any rename in progress is committed before a new one starts.
+			if (Controls.Contains(fq))
+				u();
+			if (item == null)
+				return;
+			fq.Tag = item;
+			fq.Text = item.Text;
+			Rectangle bounds = item.b();
+			if (ig.View == ButtonBarView.SmallIcons)
+				bounds = item.c();
+			else if (jk == SelectionArea.FullItem)
+				bounds.Height += 6;
+			// The editor sits 2 px inside the item on every side.
+			bounds.Inflate(-2, -2);
+			fq.Bounds = bounds;
+			fq.SelectionStart = item.Text.Length;
+			fq.ScrollToCaret();
+			Controls.Add(fq);
+			JNSN.a(fq);
+		}
+
+		public void RenameGroup(ButtonBarGroup group)
+		{
+			Update();
+			if (Controls.Contains(fq))
+				u();
+			if (group == null)
+				return;
+			fq.Tag = group;
+			fq.Text = group.Text;
+			Rectangle bounds = group.Bounds;
+			bounds.Inflate(-2, -2);
+			fq.Bounds = bounds;
+			fq.SelectionStart = group.Text.Length;
+			fq.ScrollToCaret();
+			Controls.Add(fq);
+			JNSN.a(fq);
+		}
+
+		protected override void OnLeave(EventArgs e)
+		{
+			u();
+			base.OnLeave(e);
+		}
+
+		/// <summary>
+		/// This returns true only when the editor was on the control and has been removed. Enter is
+		/// consumed only in that case.
+		/// </summary>
+		private Boolean u()
+		{
+			if (fq.Tag != null)
+			{
+				// The exact type is compared, so subclasses of ButtonBarItem or ButtonBarGroup
+				// match neither branch.
+				if (Object.ReferenceEquals(fq.Tag.GetType(), typeof(ButtonBarItem)))
+				{
+					ButtonBarItem item = (ButtonBarItem)fq.Tag;
+					if (fq.Text != null)
+					{
+						item.Text = fq.Text;
+						OnItemRenamed(new ItemEventArgs(item));
+					}
+					if (Controls.Contains(fq))
+					{
+						Controls.Remove(fq);
+						return true;
+					}
+				}
+				else if (Object.ReferenceEquals(fq.Tag.GetType(), typeof(ButtonBarGroup)))
+				{
+					ButtonBarGroup group = (ButtonBarGroup)fq.Tag;
+					// A group raises GroupRenamed only when its text changed. An item is renamed
+					// whenever the text is not null.
+					if (group.Text != fq.Text)
+					{
+						group.Text = fq.Text;
+						OnGroupRenamed(new GroupEventArgs(group));
+					}
+					if (Controls.Contains(fq))
+					{
+						Controls.Remove(fq);
+						return true;
+					}
+				}
+				fq.Tag = null;
+			}
+			return false;
+		}
+
+		protected override Boolean ProcessDialogKey(Keys key)
+		{
+			if (Keys.Enter == key)
+			{
+				if (u())
+					return true;
+			}
+			else if (Keys.Escape == key)
+			{
+				// Escape drops the edit without applying the text.
+				fq.Tag = null;
+				if (Controls.Contains(fq))
+				{
+					Controls.Remove(fq);
+					return true;
+				}
+			}
+			return base.ProcessDialogKey(key);
+		}
+
+		private ButtonBarFormatStyle d(ButtonBarGroup group)
+		{
+			// The call a() can hand back its receiver. An intermediate style is finished with d()
+			// only when it is not the style being returned.
+			ButtonBarFormatStyle defaultStyle = E();
+			ButtonBarFormatStyle controlStyle = defaultStyle.a(jq);
+			ButtonBarFormatStyle groupStyle = controlStyle.a(group.FormatStyle);
+			if (!Object.ReferenceEquals(controlStyle, groupStyle))
+				controlStyle.d();
+			if (!Object.ReferenceEquals(defaultStyle, groupStyle))
+				defaultStyle.d();
+			return groupStyle;
+		}
+
+		private void a(Int32 delta)
+		{
+			// Wheel input is ignored until the handle exists and the client area is non-empty.
+			// Negative steps scroll with fr, and positive steps scroll with fo.
+			if (Created && ClientRectangle.Width > 0 && ClientRectangle.Height > 0)
+			{
+				if (delta < 0)
+				{
+					if (fr != null && fr.Visible && fr.c())
+						o();
+				}
+				else if (delta > 0 && fo != null && fo.Visible && fo.c())
+					n();
+			}
+		}
+
+		protected override void WndProc(ref Message msg)
+		{
+			if (msg.Msg == 522)
+			{
+				// Dividing by 65536 keeps the signed upper 16 bits of WParam, and dividing by 120
+				// turns them into whole steps. For example, 0x00780000 gives 120, then 1, and
+				// 0xFF880000 gives -120, then -1. A rotation under 120 gives 0, and the control
+				// does not scroll.
+				Int32 delta = (int)(long)msg.WParam / 65536 / 120;
+				this.a(delta);
+				return;
+			}
+			base.WndProc(ref msg);
+		}
+
+		protected override void OnFontChanged(EventArgs e)
+		{
+			base.OnFontChanged(e);
+			this.a(false);
+		}
+
+		protected override void OnMouseDown(MouseEventArgs e)
+		{
+			base.OnMouseDown(e);
+			JNSN.a(this);
+			u();
+			hm = System.Windows.Forms.Cursor.Position;
+			if (e.Button == MouseButtons.Left)
+			{
+				if (gn.Contains(e.X, e.Y))
+				{
+					ButtonBarItem item = this.a(e.X, e.Y);
+					if (item != null && item.Enabled && ig.Enabled)
+					{
+						this.e((ButtonBarItem)null);
+						item.nk = ItemState.SelectedFocus;
+						hl = item;
+						this.e(item);
+						hw = item;
+						return;
+					}
+				}
+				else
+				{
+					ButtonBarGroup group = this.b(e.X, e.Y);
+					if (group != null && group.Enabled)
+					{
+						group.lr = ItemState.Selected;
+						ia = group;
+						Invalidate(group.Bounds);
+						hw = null;
+						ib = group;
+					}
+				}
+			}
+		}
+
+		internal Boolean a(OwnerDrawnArea area)
+		{
+			if ((hn & area) != OwnerDrawnArea.None)
+				return true;
+			return false;
+		}
+
+		[TypeConverter(typeof(FlagsEnumConverter))]
+		[Description("Gets or sets a value specifying which area of a ButtonBar control needs to be drawn manually.")]
+		[Editor(typeof(JNSB), typeof(UITypeEditor))]
+		[DefaultValue(OwnerDrawnArea.None)]
+		public OwnerDrawnArea OwnerDrawnArea
+		{
+			get { return hn; }
+			set { hn = value; }
+		}
+
+		[Editor(typeof(JNSB), typeof(UITypeEditor))]
+		[TypeConverter(typeof(FlagsEnumConverter))]
+		[DefaultValue(ThemedArea.All)]
+		[Description("Gets or sets a value specifying which parts of the ButtonBar will be drawn using Windows XP Visual Styles.")]
+		public ThemedArea ThemedAreas
+		{
+			get { return ho; }
+			set
+			{
+				if (ho != value)
+				{
+					// Layout is rebuilt only when the Holders bit changes. Other theme bits need
+					// just a repaint.
+					if ((ho & ThemedArea.Holders) != (value & ThemedArea.Holders))
+						this.a(false);
+					ho = value;
+					Invalidate();
+				}
+			}
+		}
+
+		internal Boolean a(Int64 startTicks)
+		{
+			Int64 elapsed = DateTime.Now.Ticks - startTicks;
+			// A tick is 100 ns, so 150000 ticks is 15 ms.
+			if (elapsed >= 150000L)
+				return true;
+			return false;
+		}
+
+		protected override void OnMouseUp(MouseEventArgs e)
+		{
+			base.OnMouseUp(e);
+			hm = Point.Empty;
+			if (!gn.Contains(e.X, e.Y))
+			{
+				ButtonBarGroup group = this.b(e.X, e.Y);
+				if (group != null && group.lr == ItemState.Selected)
+				{
+					GroupEventArgs groupArgs = new GroupEventArgs(group);
+					OnGroupClick(groupArgs);
+					group.lr = ItemState.Normal;
+					Invalidate(group.Bounds);
+					Update();
+					if (!Object.ReferenceEquals(group, ig))
+					{
+						hx = null;
+						this.e((ButtonBarItem)null);
+						// The e(group) path is taken only when gp is off, gn has area and no
+						// unfold effect is set. Otherwise the group is assigned directly.
+						if (!gp && gn.Height > 0 && gn.Width > 0 && fw == UnfoldEffect.None)
+							this.e(group);
+						else
+							SelectedGroup = group;
+					}
+				}
+			}
+			else
+			{
+				ButtonBarItem item = this.a(e.X, e.Y);
+				if (item != null)
+				{
+					// A click fires only when the button is released on the same item that was
+					// pressed. Otherwise the pressed item reverts to Normal.
+					if (Object.ReferenceEquals(item, hl))
+					{
+						ItemEventArgs itemArgs = new ItemEventArgs(item);
+						if (hz != null)
+						{
+							// Any pending hz is finished before the selection changes.
+							hz.qz();
+							hz.b();
+							hz = null;
+						}
+						SelectedItem = item;
+						hl = null;
+						OnItemClick(itemArgs);
+						Invalidate();
+					}
+					else if (hl != null)
+					{
+						hl.nk = ItemState.Normal;
+						f(hl);
+						hl = null;
+					}
+				}
+				else if (hl != null)
+				{
+					hl.nk = ItemState.Normal;
+					f(hl);
+					hl = null;
+				}
+			}
+			ib = null;
+			hw = null;
+			// After release, a selected item that was left in a non-Normal state is redrawn.
+			if (ic != null && ic.nk != ItemState.Normal && !gg)
+			{
+				this.e(ic);
+				this.e((ButtonBarItem)null);
+			}
+		}
+
+		internal void d(ButtonBarItem item)
+		{
+			ItemEventArgs itemArgs = new ItemEventArgs(item);
+			OnItemClick(itemArgs);
+		}
+
+		[Browsable(false)]
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+		public ButtonBarGroupCollection Groups
+		{
+			get { return hs; }
+		}
+
+		internal void a(ButtonBarGroupCollection groups)
+		{
+			hs = groups;
+			this.a(true);
+		}
+
+		internal void v()
+		{
+			ht = false;
+			Invalidate();
+		}
+
+		internal void f(ButtonBarGroup group)
+		{
+			if (!group.Container)
+			{
+				if (group.ContainerControl != null)
+				{
+					group.ContainerControl.Dispose();
+					group.ContainerControl = null;
+				}
+			}
+			else if (group.ContainerControl == null)
+			{
+				ButtonBarContainerControl containerControl = new ButtonBarContainerControl(this, group);
+				group.ContainerControl = containerControl;
+				// kd is off while the initial empty bounds are assigned, then turned back on.
+				containerControl.kd = false;
+				containerControl.Bounds = Rectangle.Empty;
+				containerControl.kd = true;
+				// When the control is sited, the new container control is added to the same
+				// IContainer.
+				if (Container != null)
+				{
+					Container.Add(containerControl);
+				}
+				Controls.Add(containerControl);
+			}
+			else if (group.ContainerControl.kc == null)
+			{
+				group.ContainerControl.kc = group;
+				group.ContainerControl.kb = this;
+			}
+			this.a(true);
+		}
+
+		internal void a(Boolean resetItem)
+		{
+			this.e((ButtonBarItem)null);
+			if (resetItem)
+				hx = null;
+			hu = false;
+			ht = false;
+			Invalidate(ClientRectangle, true);
+		}
+
+		internal void w()
+		{
+			Invalidate();
+		}
+
+		[Description("The color of the border of the control and headers when its border style is flat.")]
+		public Color FlatBorderColor
+		{
+			get { return hv; }
+			set
+			{
+				if (hv != value)
+				{
+					hv = value;
+					it.i(value);
+					if (fr != null)
+					{
+						fr.qo.i(value);
+						fr.Invalidate();
+					}
+					if (fo != null)
+					{
+						fo.qo.i(value);
+						fo.Invalidate();
+					}
+					Invalidate(ClientRectangle);
+				}
+			}
+		}
+
+		public Boolean ShouldSerializeFlatBorderColor()
+		{
+			// The color is serialized only when it differs from ControlDark, the value
+			// ResetFlatBorderColor restores.
+			return !(hv.Equals(SystemColors.ControlDark));
+		}
+
+		public void ResetFlatBorderColor()
+		{
+			FlatBorderColor = SystemColors.ControlDark;
+		}
+
+		private ButtonBarGroup x()
+		{
+			return ia;
+		}
+
+		private void g(ButtonBarGroup group)
+		{
+			if (!Object.ReferenceEquals(ia, group))
+			{
+				if (ia != null)
+				{
+					ia.lr = ItemState.Normal;
+					Invalidate(ia.Bounds);
+				}
+				ia = group;
+				if (ia != null)
+				{
+					// Hover does not overwrite the Selected state of a pressed group.
+					if (ia.lr != ItemState.Selected)
+						ia.lr = ItemState.Focus;
+					Invalidate(ia.Bounds);
+				}
+			}
+		}
+
+		private ButtonBarItem y()
+		{
+			return hy;
+		}
+
+		[Browsable(false)]
+		[Description("The ButtonBarItem object currently selected.")]
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public ButtonBarItem SelectedItem
+		{
+			get { return ic; }
+			set
+			{
+				if (!Object.ReferenceEquals(ic, value))
+				{
+					// Handlers may cancel. On cancel the current selection is kept and only the
+					// requested item is reset.
+					ItemCancelEventArgs cancelArgs = new ItemCancelEventArgs(value);
+					OnSelectingItem(cancelArgs);
+					if (cancelArgs.Cancel)
+					{
+						value.nk = ItemState.Normal;
+						value.a(false);
+						Invalidate();
+						return;
+					}
+					// The old item is deselected and repainted before ic changes, so its inflated
+					// bounds are cleared first.
+					if (ic != null)
+					{
+						ic.nk = ItemState.Normal;
+						ic.a(false);
+						Invalidate(Rectangle.Inflate(ic.c(), 4, 4));
+						Update();
+					}
+					ic = value;
+					if (ic != null)
+						ic.a(true);
+					EventArgs selectedArgs = new EventArgs();
+					OnItemSelected(selectedArgs);
+					if (ic != null)
+					{
+						// Selecting an item in another group switches SelectedGroup to that group.
+						// This happens after ItemSelected is raised and before EnsureVisible.
+						if (!Object.ReferenceEquals(ic.mp.a(), ig))
+						{
+							SelectedGroup = ic.mp.a();
+							Update();
+						}
+						if (gg)
+							ic.nk = ItemState.Selected;
+						EnsureVisible(ic);
+					}
+					Invalidate();
+				}
+			}
+		}
+
+		[DefaultValue(DragMode.Automatic)]
+		public DragMode DragMode
+		{
+			get { return id; }
+			set { id = value; }
+		}
+	}
+}

@@ -1,0 +1,1333 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using Janus.Windows.ButtonBar.Design;
+using Janus.Windows.ButtonBar.Internal;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+namespace Janus.Windows.ButtonBar
+{
+	/// <summary>
+	/// Represents a Office 2003 style control.
+	/// </summary>
+	public partial class ButtonBar : System.Windows.Forms.Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	{
+		#region Events
+
+		#region GroupClick / OnGroupClick
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Raises the event that is fired when a ButtonBarGroup has been clicked.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnGroupClick(GroupEventArgs e)
+		{
+			// Events[key] is null when nobody subscribed. The handler is read into a local and
+			// checked before it is invoked.
+			GroupEventHandler eh = (GroupEventHandler)Events[jb];
+			if (eh != null)
+				eh(this, e);
+		}
+		#endregion
+
+		/// <summary>
+		/// Event fired everytime a ButtonBarGroup is renamed.
+		/// </summary>
+		[Description("Event fired when the user renamed a ButtonBarGroup.")]
+		public event GroupEventHandler GroupRenamed
+		{
+			add
+			{
+				// Each event stores its handlers in the control's EventHandlerList under its own
+				// key, so an event with no subscribers keeps no delegate field.
+				Events.AddHandler(jc, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(jc, value);
+			}
+		}
+
+		#region OnGroupRenamed
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Fires the GroupRenamed event.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnGroupRenamed(GroupEventArgs e)
+		{
+			GroupEventHandler eh = (GroupEventHandler)Events[jc];
+			if (eh != null)
+				eh(this, e);
+		}
+
+		#endregion
+
+		/// <summary>
+		/// Event fired everytime a ButtonBarItem is renamed.
+		/// </summary>
+		[Description("Event fired when the user renamed a ButtonBarItem.")]
+		public event ItemEventHandler ItemRenamed
+		{
+			add
+			{
+				Events.AddHandler(jd, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(jd, value);
+			}
+		}
+
+		#region OnItemRenamed
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Fires the ItemRenamed event.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnItemRenamed(ItemEventArgs e)
+		{
+			ItemEventHandler eh = (ItemEventHandler)Events[jd];
+			if (eh != null)
+				eh(this, e);
+		}
+
+		#endregion
+
+		/// <summary>
+		/// Event fired when an area of the ButtonBar is being Drawn.
+		/// </summary>
+		public event DrawButtonBarAreaEventHandler DrawButtonBarArea
+		{
+			add
+			{
+				Events.AddHandler(je, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(je, value);
+			}
+		}
+
+		#region OnDrawButtonBarArea
+
+		/// <summary>
+		/// Fires the DrawButtonBarArea
+		/// </summary>
+		protected virtual void OnDrawButtonBarArea(DrawButtonBarAreaEventArgs e)
+		{
+			DrawButtonBarAreaEventHandler eh = (DrawButtonBarAreaEventHandler)Events[je];
+			if (eh != null)
+				eh(this, e);
+		}
+		#endregion
+
+		/// <summary>
+		/// Occurs after a layout is loaded.
+		/// </summary>
+		[Description("Occurs after a layout is loaded.")]
+		public event EventHandler LayoutLoad
+		{
+			add
+			{
+				Events.AddHandler(jf, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(jf, value);
+			}
+		}
+
+		#region OnLayoutLoad
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Fires the LayoutLoad event after a layout has been loaded.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnLayoutLoad(EventArgs e)
+		{
+			EventHandler eh = (EventHandler)Events[jf];
+			if (eh != null)
+				eh(this, e);
+
+		}
+		#endregion
+
+		/// <summary>
+		/// Occurs after the CurrentLayout property has changed.
+		/// </summary>
+		[Description("Occurs after the CurrentLayout property has changed.")]
+		public event EventHandler CurrentLayoutChanged
+		{
+			add
+			{
+				Events.AddHandler(jg, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(jg, value);
+			}
+		}
+
+		#region OnCurrentLayoutChanged
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Fires OnCurrentLayoutChanged when the CurrentLayout has been successfully changed.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnCurrentLayoutChanged(EventArgs e)
+		{
+			EventHandler eh = (EventHandler)Events[jg];
+			if (eh != null)
+				eh(this, e);
+
+		}
+		#endregion
+
+		/// <summary>
+		/// Occurs before the CurrentLayout property changes.
+		/// </summary>
+		[Description("Occurs before the CurrentLayout property changes")]
+		public event CancelEventHandler CurrentLayoutChanging
+		{
+			add
+			{
+				Events.AddHandler(jh, value);
+			}
+			remove
+			{
+				Events.RemoveHandler(jh, value);
+			}
+		}
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Fires the CurrentLayoutChanging event before the CurrentLayout changes.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		protected virtual void OnCurrentLayoutChanging(CancelEventArgs e)
+		{
+			// Handlers may set e.Cancel. The caller has to read it after this returns and skip the
+			// layout change when it is set.
+			CancelEventHandler eh = (CancelEventHandler)Events[jh];
+			if (eh != null)
+				eh(this, e);
+		}
+		#endregion
+
+		#region Group Painting
+
+		/// <summary>
+		/// Paints the HeaderArea of the ButtonBar
+		/// </summary>
+		private void a(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
+		{
+			if (!go)
+				return;
+			bool handled = false;
+			// When true, each header is first offered to DrawButtonBarArea handlers. Default
+			// painting runs only while handled is false.
+			bool onlyHandleOwnerDrawnArea = a(OwnerDrawnArea.GroupHeader);
+
+			ButtonBarFormatStyle r4 = style.a(jq);
+
+			foreach (ButtonBarGroup group in hs)
+			{
+				if (!group.Visible)
+					continue;
+
+				// Groups whose bounds miss the invalidated area are skipped, so a partial repaint
+				// touches only the headers it covers.
+				Rectangle intersectionRectangle = Rectangle.Intersect(clipRectangle, group.Bounds);
+				if (intersectionRectangle.Width <= 0 || intersectionRectangle.Height <= 0)
+					continue;
+
+				// The group's own FormatStyle is layered over the shared header style r4.
+				ButtonBarFormatStyle r8 = r4.a(group.FormatStyle);
+
+				if (onlyHandleOwnerDrawnArea)
+				{
+					DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.GroupHeader, group.Bounds, group);
+					OnDrawButtonBarArea(e);
+					handled = e.Handled;
+				}
+				if (!handled)
+					a(grfx, group, group.Bounds, r8, true);
+
+				// A per-group style is passed to d() only when it differs from r4, so the shared
+				// header style survives the loop. r4 is handled the same way after the loop.
+				if (r8 != r4)
+					r8.d();
+			}
+
+			if (r4 != style)
+				r4.d();
+		}
+
+		/// <summary>
+		/// Paints the ItemArea of the ButtonBar
+		/// </summary>
+		private void b(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
+		{
+			// Returning here keeps SelectedGroup from being read below when there are no groups.
+			if (Groups.Count <= 0)
+				return;
+
+			Region oldClip;
+			Region myReg;
+
+			// The clip is replaced for the duration of item painting and restored at the end.
+			// myReg is disposed only after grfx.Clip no longer uses it.
+			oldClip = grfx.Clip;	//Save the current clipping
+			myReg = new Region(gn);  //There are no clipping so we create one
+			grfx.Clip = myReg;
+
+			bool onlyHandleOwnerDrawnBackground = false;
+			bool onlyHandleOwnerDrawnItems = false;
+			bool handled = false;
+
+			//Check if the control has OwnerDraw for the Background Area
+			onlyHandleOwnerDrawnBackground = a(OwnerDrawnArea.GroupBackground);
+
+			//Check if the control has OwnerDraw for the Items Area
+			onlyHandleOwnerDrawnItems = a(OwnerDrawnArea.Items);
+
+			//Styles
+			ButtonBarFormatStyle groupStyle = style.a(jr);
+			groupStyle = groupStyle.a(SelectedGroup.BackgroundFormatStyle);
+
+			ButtonBarFormatStyle itemGroupFormatStyle = new ButtonBarFormatStyle(js);
+			if (itemGroupFormatStyle.ForeColor.IsEmpty)
+				itemGroupFormatStyle.ForeColor = style.ForeColor;
+
+			ButtonBarFormatStyle groupItemsFormatStyle = itemGroupFormatStyle.a(SelectedGroup.ItemsFormatStyle);
+
+			//Draw background space for items.
+			//If the control is Fixed don't take into account the navigation toolbars
+			if (ji)
+			{
+				Rectangle rec = gn;
+				if (il == ButtonBarOrientation.Horizontal)
+				{
+					// With the ji setting, the background reaches gm's far edge instead of
+					// stopping at gn. For example, gn.Left 10 and gm.Right 200 give a rec width of
+					// 190.
+					rec.Width = gm.Right - gn.Left;
+				}
+				else
+				{
+					rec.Height = gm.Bottom - gn.Top;
+				}
+				myReg.Dispose();
+				myReg = new Region(rec);
+				grfx.Clip = myReg;
+				if (onlyHandleOwnerDrawnBackground)
+				{
+					DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.GroupBackground, rec, null);
+					OnDrawButtonBarArea(e);
+					handled = e.Handled;
+				}
+				if (!handled)
+					a(grfx, rec, groupStyle.b(rec), clipRectangle);
+				myReg.Dispose();
+				// The clip is set back to gn before any item is drawn, so items never paint past
+				// gn even though the background did.
+				myReg = new Region(gn);
+				grfx.Clip = myReg;
+			}
+			else
+			{
+				if (onlyHandleOwnerDrawnBackground)
+				{
+					DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.GroupBackground, gn, null);
+					OnDrawButtonBarArea(e);
+					handled = e.Handled;
+				}
+				if (!handled)
+					a(grfx, gn, groupStyle.b(gn), clipRectangle);
+			}
+
+			// The background's handled value must not carry over into the item loops.
+			handled = false;
+
+			Rectangle rec2 = Rectangle.Intersect(clipRectangle, gn);
+			// In SmallIcons only the image rectangle c() is tested. Other views also test the text
+			// rectangle b(), so an item whose text alone lies in the invalidated area is still
+			// repainted.
+			if (ig.View == ButtonBarView.SmallIcons)
+			{
+				foreach (ButtonBarItem item in ig.Items)
+				{
+					if (!item.Visible)
+					{
+						// Hidden items get empty rectangles so stale bounds are not reused. An
+						// empty rectangle never intersects the clip, so they are skipped.
+						item.c(Rectangle.Empty);
+						item.b(Rectangle.Empty);
+						item.a(Rectangle.Empty);
+						continue;
+					}
+					Rectangle itemRect = Rectangle.Intersect(rec2, item.c());
+
+					if (itemRect.IsEmpty)
+						continue;
+
+					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.a(item.FormatStyle);
+
+					if (onlyHandleOwnerDrawnItems)
+					{
+						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.c(), item);
+						OnDrawButtonBarArea(e);
+						handled = e.Handled;
+					}
+					if (!handled)
+						a(grfx, item, item.c(), itemStyle, true);
+
+					if (itemStyle != groupItemsFormatStyle)
+						itemStyle.d();
+				}
+			}
+			else
+			{
+				foreach (ButtonBarItem item in ig.Items)
+				{
+					if (!item.Visible)
+					{
+						item.c(Rectangle.Empty);
+						item.b(Rectangle.Empty);
+						item.a(Rectangle.Empty);
+						continue;
+					}
+					// Union covers image and text. If only the text is invalidated, the item is
+					// still redrawn.
+					Rectangle itemRect = Rectangle.Intersect(rec2, Rectangle.Union(item.c(), item.b()));
+
+					if (itemRect.IsEmpty)
+						continue;
+
+					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.a(item.FormatStyle);
+
+					if (onlyHandleOwnerDrawnItems)
+					{
+						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.c(), item);
+						OnDrawButtonBarArea(e);
+						handled = e.Handled;
+					}
+					if (!handled)
+						a(grfx, item, itemStyle, true);
+
+					if (itemStyle != groupItemsFormatStyle)
+						itemStyle.d();
+				}
+			}
+
+			//Destroy style objects
+			if (groupItemsFormatStyle != itemGroupFormatStyle)
+				groupItemsFormatStyle.d();
+
+			if (itemGroupFormatStyle != style)
+				itemGroupFormatStyle.d();
+			//Bring back clipping
+			grfx.Clip = oldClip;
+			myReg.Dispose();
+			myReg = null;
+		}
+		#endregion
+
+		#region Private members
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// This method returns the first visible item of a specific group.
+		/// </summary>
+		/// <param name="itemGroup">A group.</param>
+		/// <returns>A ButtonBarItem object, It is the first visible item in the group.</returns>
+		/// -----------------------------------------------------------------------------
+		private ButtonBarItem h(ButtonBarGroup itemGroup)
+		{
+			if (itemGroup == null)
+				return null;
+
+			foreach (ButtonBarItem newItem in itemGroup.Items)
+			{
+				if (newItem.Visible)
+					return newItem;
+			}
+			return null;
+		}
+
+		#region Last visible item
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// This method returns the last visible item of a specific group.
+		/// </summary>
+		/// <param name="itemGroup">A group.</param>
+		/// <returns>A ButtonBarItem object, It is the last visible item in the group.</returns>
+		/// -----------------------------------------------------------------------------
+		private ButtonBarItem i(ButtonBarGroup itemGroup)
+		{
+			if (itemGroup == null)
+				return null;
+
+			for (int i = itemGroup.Items.Count - 1; i >= 0; i--)
+			{
+				ButtonBarItem newItem = itemGroup.Items[i];
+				if (newItem.Visible)
+					return newItem;
+			}
+			return null;
+		}
+
+		#endregion
+
+		#region Next visible item
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Returns the next visible item of the selected group after a specific position.
+		/// </summary>
+		/// <param name="index">Specifies the index of the lastly item referred.</param>
+		/// <returns>A ButtonBarItem object.</returns>
+		/// -----------------------------------------------------------------------------
+		private ButtonBarItem b(int index)
+		{
+			ButtonBarGroup grp = ig;
+			if (grp == null)
+				return null;
+
+			for (int i = index + 1; i < grp.Items.Count; i++)
+			{
+				ButtonBarItem item = grp.Items[i];
+				if (item.Visible)
+					return item;
+			}
+			return null;
+		}
+
+		#endregion
+
+		#region Previous visible item
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Returns the previous visible item of the selected group before a specific position.
+		/// </summary>
+		/// <param name="index">Specifies the index of the lastly item referred.</param>
+		/// <returns>A ButtonBarItem object.</returns>
+		/// -----------------------------------------------------------------------------
+		private ButtonBarItem c(int index)
+		{
+			ButtonBarGroup grp = ig;
+			if (grp == null)
+				return null;
+
+			for (int i = index - 1; i >= 0; i--)
+			{
+				ButtonBarItem item = grp.Items[i];
+				if (item.Visible)
+					return item;
+			}
+			return null;
+		}
+		#endregion
+
+		#region Navigation buttons
+		/// <summary>
+		/// Shows or hides the two scroll buttons fo and fr. Both are hidden when gn has no height
+		/// (vertical) or no width (horizontal).
+		/// </summary>
+		private void D()
+		{
+			ButtonBarItem firstItem = h(ig);
+			ButtonBarItem lastItem = i(ig);
+
+			if (il == ButtonBarOrientation.Vertical)
+			{
+				if (gn.Height <= 0)
+				{
+					fo.a(false);
+					fr.a(false);
+				}
+				else
+				{
+					//If the image of the selected item is outside the ClientRectangle
+					//show the Up Button
+					if (hx == null || firstItem == null || (hx.ms == firstItem.ms &&
+						hx.c().Top >= gn.Top))
+					{
+						fo.a(false);
+					}
+					else
+					{
+						fo.a(true);
+					}
+
+					if (ig != null && lastItem != null)
+					{
+						//If the image of the selected item is outside the ClientRectangle
+						//show the Down Button
+						if (ig.View == ButtonBarView.LargeIcons)
+						{
+							//for Large icons
+							if (hx == null)
+							{
+								fr.a(false);
+								// The return leaves fo as already set above. Only fr is forced
+								// off.
+								return;
+							}
+
+							// In LargeIcons the text rectangle lies below the image, so the last
+							// item's text bottom decides. The button is also hidden when hx is
+							// already the last item.
+							if (lastItem.b().Bottom <= gn.Bottom || hx.ms == lastItem.ms)
+								fr.a(false);
+							else
+								fr.a(true);
+						}
+						else
+						{
+							//for Small Icons
+							if (lastItem.c().Bottom <= gn.Bottom)
+								fr.a(false);
+							else
+								fr.a(true);
+						}
+					}
+					else
+					{
+						fr.a(false);
+					}
+				}
+			}
+			else
+			{
+				if (gn.Width <= 0)
+				{
+					fo.a(false);
+					fr.a(false);
+				}
+				else
+				{
+					//If the image of the selected item is outside the ClientRectangle
+					//show the Left Button
+					if (hx == null || firstItem == null || (hx.ms == firstItem.ms && hx.c().Left >= gn.Left))
+					{
+						fo.a(false);
+					}
+					else
+					{
+						fo.a(true);
+					}
+
+					if (ig != null && ig.Items.Count > 0)
+					{
+						//If the image of the last item is outside the ClientRectangle
+						//show the Right Button
+						lastItem = i(ig);
+						if (lastItem != null)
+						{
+							// There is a 10 px slack. If the last image ends at 95 and gn.Right is
+							// 100, then 105 > 100, so the right button can still show.
+							if (lastItem.c().Right + 10 <= gn.Right || this.hx == lastItem)
+							{
+								fr.a(false);
+							}
+							else if (this.hx == null)
+							{
+								fr.a(false);
+							}
+							else if (lastItem.c().Left != this.hx.c().Left)
+							{
+								fr.a(true);
+							}
+							else
+							{
+								fr.a(false);
+							}
+						}
+						else
+						{
+							fr.a(false);
+						}
+					}
+					else
+					{
+						fr.a(false);
+					}
+				}
+			}
+		}
+		#endregion
+
+		#region Visual style assignment
+
+		#region Format style
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Assigns the ButtonBarStyle to a particular style.
+		/// </summary>
+		/// <param name="s">A ButtonBarFormatStyle object to set the style.</param>
+		/// <param name="p">The VisualStyle to apply to the format style.</param>
+		/// -----------------------------------------------------------------------------
+		private void a(ButtonBarFormatStyle s, VisualStyle p)
+		{
+			// A style already at p is left untouched. Any VisualStyle other than Office2003 maps
+			// to the Office2000 ButtonBarStyle.
+			if (s.le != p)
+			{
+				if (p == VisualStyle.Office2003)
+					s.a(ButtonBarStyle.Office2003);
+				else
+					s.a(ButtonBarStyle.Office2000);
+			}
+		}
+		#endregion
+
+		#region Themed area
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Updates the format styles of a themed area to its VisualStyle.
+		/// </summary>
+		/// <param name="ca">The themed area to update.</param>
+		/// -----------------------------------------------------------------------------
+		internal void b(ThemedArea ca)
+		{
+			// Border needs no format style update. It returns early, so the later Border case
+			// never runs.
+			if (ca == ThemedArea.Border)
+			{
+				a(false);
+				return;
+			}
+
+			VisualStyle vs = c(ca);
+			switch (ca)
+			{
+				case ThemedArea.Background:
+					a(GroupsBackgroundFormatStyle, vs);
+					break;
+
+				case ThemedArea.Groups:
+					a(GroupsFormatStyle, vs);
+					a(HoverGroupFormatStyle, vs);
+					a(false);
+					break;
+
+				case ThemedArea.Items:
+					a(HoverItemFormatStyle, vs);
+					a(SelectedItemFormatStyle, vs);
+					a(ItemsFormatStyle, vs);
+					break;
+
+				case ThemedArea.Border:
+					a(false);
+					break;
+			}
+		}
+		#endregion
+
+		#endregion
+
+		#region Control painting
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Paints the background and border of the control.
+		/// </summary>
+		/// <param name="grfx">The graphics object.</param>
+		/// <param name="clipRectangle">The clip rectangle.</param>
+		/// <param name="b">Specifies whether the items and group headers are painted.</param>
+		/// -----------------------------------------------------------------------------
+		private void a(Graphics grfx, Rectangle clipRectangle, bool b)
+		{
+			ButtonBarFormatStyle ControlAreaStyle = this.E();
+
+			System.Drawing.Rectangle rec = base.ClientRectangle;
+			VisualStyle vs = c(ThemedArea.Background);
+
+			#region Paint the background
+
+			//Draw the background space
+			if (this.a(ThemedArea.Background))
+			{
+				// iu is created once, from the first four images of fp, and reused by the border
+				// and item painting.
+				if (iu == null)
+					iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+				float Angle = 0f;
+				if (il == ButtonBarOrientation.Horizontal)
+					Angle = 90f;
+				// The brush spans the whole client area while only clipRectangle is filled, so a
+				// partial repaint lines up with the rest of the gradient. An angle of 90 turns it
+				// for horizontal orientation.
+				System.Drawing.Brush backgroundBrush = iu.a(base.ClientRectangle, vs, Angle);
+				if (backgroundBrush != null)
+				{
+					grfx.FillRectangle(backgroundBrush, clipRectangle);
+					backgroundBrush.Dispose();
+					backgroundBrush = null;
+				}
+			}
+			else
+			{
+				ButtonBarFormatStyle s = new ButtonBarFormatStyle(GroupsBackgroundFormatStyle);
+				if (s.BackColor.IsEmpty)
+					s.BackColor = this.BackColor;
+
+				System.Drawing.Brush backgroundBrush = s.b(base.ClientRectangle);
+				if (backgroundBrush != null)
+				{
+					grfx.FillRectangle(backgroundBrush, clipRectangle);
+					// In this branch the brush comes from s, so s.d() is called rather than
+					// disposing the brush directly.
+					s.d();
+				}
+			}
+			#endregion
+
+			// gm holds the client area, then the area inside the border while content paints, then
+			// the client area again before the final border pass.
+			gm = rec;
+
+			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
+			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			{
+				if (iu == null)
+					iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+				// For a themed border nothing is drawn yet. The content area shrinks by 1 px per
+				// side, e.g. 200x400 at (0,0) becomes 198x398 at (1,1).
+				rec.Inflate(-1, -1);
+			}
+			else
+			{
+				if (z() == Janus.Windows.ButtonBar.BorderStyle.Standard)
+				{
+					borderStyle = newBorderStyle.Sunken;
+				}
+				else if (z() == Janus.Windows.ButtonBar.BorderStyle.Flat)
+				{
+					borderStyle = newBorderStyle.Flat;
+				}
+
+				if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
+				{
+					it.b(this.BackColor);
+					it.i(this.hv);
+
+					rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
+				}
+			}
+
+			gm = rec;
+
+			if (b)
+			{
+				// Each of these calls runs only while its flag is false. The flag is set right
+				// after, so later paints skip the call until something clears the flag.
+				if (!hu)
+				{
+					d(grfx, ControlAreaStyle);
+					hu = true;
+				}
+				if (!ht)
+				{
+					d(grfx, ig, ControlAreaStyle);
+					ht = true;
+				}
+				// The items area is painted only for a selected group that is not a Container.
+				// Headers are painted afterwards so they sit over the item background.
+				if (ig != null && !ig.Container)
+					this.b(grfx, clipRectangle, ControlAreaStyle);
+				a(grfx, clipRectangle, ControlAreaStyle);
+			}
+
+			// Borders are painted after the content, so they end up over any header or item
+			// reaching the control edge.
+			rec = base.ClientRectangle;
+			gm = rec;
+
+			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			{
+				if (c(ThemedArea.Border) == VisualStyle.Office2003)
+				{
+					Pen linePen = new Pen(iu.k);
+					rec = JNSN.a(grfx, linePen, rec);
+					linePen.Dispose();
+					linePen = null;
+				}
+				else
+				{
+					rec = JNSN.a(grfx, iu.a(), rec);
+				}
+			}
+			else if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			{
+				it.b(this.BackColor);
+				it.i(this.hv);
+
+				rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
+			}
+
+			gm = rec;
+			ControlAreaStyle.d();
+		}
+		#endregion
+		#endregion
+
+		#region Public members
+
+		#region BackgroundImageDrawMode
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Specifies how the background image of the ButtonBar is drawn.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		[DefaultValue(ImageDrawMode.Stretched), Description("Specifies how the background image of the ButtonBar is drawn.")]
+		public ImageDrawMode BackgroundImageDrawMode
+		{
+			get { return jj; }
+			set
+			{
+				// Values cast from undefined integers are rejected with
+				// InvalidEnumArgumentException instead of being stored.
+				if (!Enum.IsDefined(typeof(ImageDrawMode), value))
+					throw new InvalidEnumArgumentException();
+
+				// Setting the same value does nothing. A change repaints only the gn area.
+				if (value != jj)
+				{
+					jj = value;
+					Invalidate(this.gn);
+				}
+			}
+		}
+		#endregion
+
+		#region Visual styles
+
+		#region SelectionArea
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Specifies which part of the ButtonBarItem objects will be selected when the mouse pointer moves over them.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		[DefaultValue(SelectionArea.Image), Description("Specifies which part of the ButtonBarItem objects will be selected when the mouse pointer moves over them.")]
+		public SelectionArea SelectionArea
+		{
+			get { return jk; }
+			set
+			{
+				if (jk != value)
+				{
+					jk = value;
+					v();
+				}
+			}
+		}
+
+		#endregion
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Specifies the VisualStyle for a Themed Area.
+		/// </summary>
+		/// <param name="themedArea">The area to be painted.</param>
+		/// <returns>The VisualStyle that will used to draw the specific area.</returns>
+		/// -----------------------------------------------------------------------------
+		internal VisualStyle c(ThemedArea themedArea)
+		{
+			VisualStyle visualStyle = VisualStyle.Default;
+			switch (themedArea)
+			{
+				case ThemedArea.Background:
+					visualStyle = VisualStyleAreas.BackgroundStyle;
+					break;
+				case ThemedArea.Border:
+					visualStyle = VisualStyleAreas.ControlBorderStyle;
+					break;
+				case ThemedArea.Groups:
+					visualStyle = VisualStyleAreas.GroupsStyle;
+					break;
+				case ThemedArea.Items:
+					visualStyle = VisualStyleAreas.ItemsStyle;
+					break;
+			}
+			// A Default area style falls back to the control's VisualStyle. The VisualStyle setter
+			// turns Default into Standard before storing it.
+			if (visualStyle == VisualStyle.Default)
+				visualStyle = this.VisualStyle;
+			return visualStyle;
+		}
+
+		#region VisualStyleAreas
+
+		/// <summary>
+		/// Returns the ButtonBarAreasStyle object used to specify the Style for the areas in the ButtonBar control.
+		/// </summary>
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content),
+		 Description("Returns the ButtonBarAreasStyle object used to specify the Style for the areas in the ButtonBar control.")]
+		public ButtonBarVisualStyleAreas VisualStyleAreas
+		{
+			get { return jl; }
+		}
+		#endregion
+
+		#region VisualStyle
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Specifies the the appearance for the ButtonBar control.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		[DefaultValue(VisualStyle.Standard), Description("Specifies the the appearance for the ButtonBar control.")]
+		public VisualStyle VisualStyle
+		{
+			get { return jm; }
+			set
+			{
+				if (!Enum.IsDefined(typeof(VisualStyle), value))
+					throw new InvalidEnumArgumentException();
+
+				// Default is accepted but never stored. It is coerced to Standard.
+				if (value == VisualStyle.Default)
+					value = VisualStyle.Standard;
+
+				if (jm != value)
+				{
+					jm = value;
+					if (jm == VisualStyle.Office2003)
+					{
+						SelectedItemFormatStyle.a(ButtonBarStyle.Office2003);
+						HoverItemFormatStyle.a(ButtonBarStyle.Office2003);
+						GroupsFormatStyle.a(ButtonBarStyle.Office2003);
+						jv.a(ButtonBarStyle.Office2003);
+					}
+					else
+					{
+						// ft itself is rewritten, so after leaving Office2003 the Office2000 style
+						// stays in ft for later non-Office2003 settings.
+						if (ft == ButtonBarStyle.Office2003)
+							ft = ButtonBarStyle.Office2000;
+						SelectedItemFormatStyle.a(ft);
+						HoverItemFormatStyle.a(ft);
+						GroupsFormatStyle.a(ft);
+						jv.a(ft);
+					}
+
+					a(false);
+				}
+			}
+		}
+
+		#endregion
+
+		#region ItemAppearance
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Indicates the appearance of the ButtonBarItem objects in the ButtonBar control.
+		/// </summary>
+		/// -----------------------------------------------------------------------------
+		[DefaultValue(Janus.Windows.ButtonBar.ItemAppearance.PopUp), Description("Indicates the appearance of the ButtonBarItem objects in the ButtonBar control.")]
+		public ItemAppearance ItemAppearance
+		{
+			get { return jn; }
+			set
+			{
+				if (jn != value)
+				{
+					jn = value;
+					this.Invalidate();
+				}
+			}
+		}
+		#endregion
+
+		#region Item painting
+
+		#region Item
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// This method paints a ButtonBarItem.
+		/// </summary>
+		/// <param name="grfx">The Graphics where the item is going to be drawn.</param>
+		/// <param name="item">The ButtonBarItem to paint.</param>
+		/// <param name="itemStyleToUse">The ButtonBarFormatStyle to use when painting the item.</param>
+		/// <param name="drawItemName">Specifies wether the name of the item will drawn or not.</param>
+		/// -----------------------------------------------------------------------------
+		private void a(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemStyleToUse, bool drawItemName)
+		{
+			// In the SelectedFocus branch below, both variants are derived from itemStyleToUse.
+			// Only the ju variant is kept. The jt variant is passed to d() when it is a separate
+			// object.
+			bool itemSelected = false;
+			bool itemFocused = false;
+			bool hasUser32 = false;
+
+			// Despite its name, this holds a(ThemedArea.Items). When true, the frame is painted
+			// through iu or JNSJ instead of through it.
+			bool onlyHandleOwnerDrawnArea = a(ThemedArea.Items);
+			// An item counts as enabled only if the item, the control and the selected group are
+			// all enabled. A disabled item never gets the selected or focused style.
+			bool itemEnabled = item.Enabled && Enabled && ig.Enabled;
+			VisualStyle vs = c(ThemedArea.Items);
+
+			GroupAppearance groupAppearance = GroupAppearance.Flat;
+
+			Rectangle imageRectangle = item.c();
+			Rectangle imageToDraw = imageRectangle;
+
+			//Create the rectangle to draw the image stretch
+			if (jk == SelectionArea.FullItem)
+			{
+				imageToDraw = item.a();
+			}
+			else
+			{
+				imageToDraw.Inflate(-2, -2);
+			}
+
+			ButtonBarFormatStyle aux2 = itemStyleToUse;
+
+			if (item.nk == ItemState.Selected && itemEnabled)
+			{
+				aux2 = itemStyleToUse.a(jt);
+				hasUser32 = true;
+				itemSelected = true;
+			}
+			else if (item.nk == ItemState.Focus && itemEnabled)
+			{
+				aux2 = itemStyleToUse.a(ju);
+				itemFocused = true;
+			}
+			else if (item.nk == ItemState.SelectedFocus)
+			{
+				if (itemEnabled)
+				{
+					// A disabled item in SelectedFocus sets no flags and keeps itemStyleToUse, so
+					// it paints like an unselected item.
+					ButtonBarFormatStyle aux3 = itemStyleToUse.a(jt);
+					aux2 = itemStyleToUse.a(ju);
+					if (aux2 != aux3)
+						aux3.d();
+					itemFocused = true;
+					hasUser32 = true;
+					itemSelected = true;
+				}
+			}
+
+			if (itemFocused || itemSelected)
+			{
+				// With Normal appearance, a focused or selected item gets a PopUp frame. Every
+				// other case keeps Flat.
+				if (jn == ItemAppearance.Normal)
+					groupAppearance = GroupAppearance.PopUp;
+			}
+
+			if (!onlyHandleOwnerDrawnArea)
+			{
+				if (aux2.BackColor.IsEmpty)
+				{
+					it.b(GroupsBackgroundFormatStyle.BackColor);
+					it.i(this.FlatBorderColor);
+				}
+				else
+				{
+					it.b(aux2.BackColor);
+					it.i(System.Drawing.SystemColors.Highlight);
+				}
+				// If the colour is still empty after the choice above, for example because
+				// GroupsBackgroundFormatStyle has no BackColor, the control's BackColor is used
+				// instead.
+				if (it.a().IsEmpty)
+				{
+					it.b(this.BackColor);
+					it.i(this.FlatBorderColor);
+				}
+				it.a(grfx, imageRectangle, itemFocused, hasUser32, groupAppearance, aux2);
+			}
+			else
+			{
+				if (vs == VisualStyle.Office2003)
+				{
+					if (itemFocused || itemSelected)
+					{
+						if (iu == null)
+							iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+						iu.a(grfx, imageRectangle, itemFocused, itemSelected);
+					}
+				}
+				else
+				{
+					JNSJ.a(grfx, imageRectangle, itemFocused, itemSelected, itemEnabled, jo);
+				}
+			}
+
+			if (itemSelected)
+			{
+				// In Normal appearance or the themed branch, a selected image is shifted 1 px
+				// right and down. With the 28x28 example it moves from (2,2) to (3,3).
+				if (jn == ItemAppearance.Normal || onlyHandleOwnerDrawnArea)
+					imageToDraw.Offset(1, 1);
+			}
+
+			Image image = c(item);
+			int alpha;
+			// Only a focused, enabled item with iv set takes the overload without alpha. Every
+			// other item passes the alpha from b(item) and its enabled state.
+			if (itemFocused && itemEnabled && iv)
+			{
+				JNSN.a(grfx, item.Icon, image, imageToDraw);
+			}
+			else
+			{
+				alpha = b(item);
+				JNSN.a(grfx, item.Icon, image, alpha, gk, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
+			}
+
+			if (drawItemName)
+				a(grfx, item, aux2, vs);
+
+			// d() is called only when aux2 was derived here, so the caller's itemStyleToUse is
+			// never passed to it.
+			if (aux2 != itemStyleToUse)
+				aux2.d();
+		}
+		#endregion
+
+
+		#region Group text
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Paints the text of the ButtonBarGroup.
+		/// </summary>
+		/// <param name="grfx">Graphic where the text is going to be painted.</param>
+		/// <param name="group">The group whose text is painted.</param>
+		/// <param name="textRectangle">The rectangle that will contain the text.</param>
+		/// <param name="stringFormat">A StringFormat to be used by the string.</param>
+		/// <param name="groupStyle">Indicates the style in which the FontAppearance of the group is.</param>
+		/// -----------------------------------------------------------------------------
+		private void a(Graphics grfx, ButtonBarGroup group, System.Drawing.Rectangle textRectangle, System.Drawing.StringFormat stringFormat, ButtonBarFormatStyle groupStyle)
+		{
+			// This method disposes stringFormat. Callers must not use it after the call.
+			stringFormat.LineAlignment = StringAlignment.Center;
+			System.Drawing.Font textFont = groupStyle.a(Font);
+
+			if (!group.Enabled)
+			{
+				// Disabled text is shifted 1 px right and down and drawn through the helper with
+				// the group's BackColor. The helper gets the flat variant when ih is Flat.
+				textRectangle.Offset(1, 1);
+				bool flatText = false;
+				if (ih == GroupAppearance.Flat)
+				{
+					flatText = true;
+				}
+				a(grfx, groupStyle.BackColor, group.Text, textFont, stringFormat, textRectangle, flatText, groupStyle.ForeColorAlphaMode);
+			}
+			else
+			{
+				// Enabled text is drawn only when the style yields a brush. Otherwise nothing is
+				// drawn.
+				if (groupStyle.b() != null)
+				{
+					grfx.DrawString(group.Text, textFont, groupStyle.b(), (RectangleF)textRectangle, stringFormat);
+				}
+			}
+			stringFormat.Dispose();
+			stringFormat = null;
+		}
+		#endregion
+
+		#region Item text
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// Paints the text of the item, use the ButtonBarFormatStyle of the item.
+		/// </summary>
+		/// <param name="grfx">Graphic where the text is going to be painted.</param>
+		/// <param name="item">The item whose text is painted.</param>
+		/// <param name="itemFormatStyle">The style used to paint the text.</param>
+		/// <param name="vs">The VisualStyle of the items.</param>
+		/// -----------------------------------------------------------------------------
+		private void a(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemFormatStyle, VisualStyle vs)
+		{
+
+			bool nst = false;
+
+			// The flat text variant is used for Flat appearance or the Office2003 items style.
+			if (jn == ItemAppearance.Flat || vs == VisualStyle.Office2003)
+				nst = true;
+
+			System.Drawing.Rectangle textRectangle = item.b();
+			System.Drawing.StringFormat stringFormat = new System.Drawing.StringFormat();
+			System.Drawing.Font textFont = itemFormatStyle.a(Font);
+
+			stringFormat.Alignment = StringAlignment.Center;
+			stringFormat.Trimming = StringTrimming.EllipsisCharacter;
+			// LineLimit shows only whole lines. Together with EllipsisCharacter, a long name ends
+			// in "..." instead of a clipped half line.
+			stringFormat.FormatFlags |= StringFormatFlags.LineLimit;
+			stringFormat.FormatFlags |= StringFormatFlags.FitBlackBox;
+
+			// Text is drawn as disabled, in GrayText shifted by 1 px, if the item, the control or
+			// the selected group is disabled.
+			if (!item.Enabled || !Enabled || !ig.Enabled)
+			{
+				textRectangle.Offset(1, 1);
+				a(grfx, System.Drawing.SystemColors.GrayText, item.Text, textFont, stringFormat, textRectangle, nst, itemFormatStyle.ForeColorAlphaMode);
+			}
+			else
+			{
+				if (itemFormatStyle.b() != null)
+				{
+					grfx.DrawString(item.Text, textFont, itemFormatStyle.b(), (RectangleF)textRectangle, stringFormat);
+				}
+			}
+			stringFormat.Dispose();
+			stringFormat = null;
+		}
+		#endregion
+
+		#region System colors
+
+		/// -----------------------------------------------------------------------------
+		/// <summary>
+		/// The control is invalidated when it receives this message.
+		/// </summary>
+		/// <param name="e">The event data.</param>
+		/// -----------------------------------------------------------------------------
+		protected override void OnSystemColorsChanged(EventArgs e)
+		{
+			// The hover and selected styles are reapplied from their lf values so they pick up the
+			// new system colours. Invalidate(true) repaints child controls too.
+			base.OnSystemColorsChanged(e);
+			HoverGroupFormatStyle.a(jv.lf);
+			HoverItemFormatStyle.a(HoverItemFormatStyle.lf);
+			SelectedItemFormatStyle.a(SelectedItemFormatStyle.lf);
+			base.Invalidate(true);
+		}
+		#endregion
+
+		#endregion 
+
+		#endregion
+		#endregion
+	}
+}

@@ -1,0 +1,135 @@
+namespace Janus.Windows.ButtonBar.Internal
+{
+  using System;
+  using System.Drawing;
+  using System.Security;
+  using System.Security.Permissions;
+
+  internal partial class JNSG
+  {
+    internal ButtonBarItem dl;
+    private Rectangle bounds;
+    private Bitmap image;
+    private Bitmap background;
+    /// <summary>
+    /// Draws an item's image directly on the screen while it is dragged, and keeps the pixels it
+    /// covered so they can be put back.
+    /// </summary>
+    internal JNSG(ButtonBarItem item, int width, int height)
+    {
+      a(item, width, height);
+    }
+    /// <summary>
+    /// Grabs the screen area first, then draws over it. Reversing these steps would capture the
+    /// image itself as the background.
+    /// </summary>
+    internal void a(Point location)
+    {
+      this.bounds.Location = location;
+      IntPtr screenDC = IntPtr.Zero;
+      Graphics graphics = null;
+      try
+      {
+        screenDC = JNSO.a(JNSO.sl());
+        graphics = Graphics.FromHdc(screenDC);
+        background = CaptureArea(screenDC, (int)location.X, (int)location.Y, bounds.Width, bounds.Height);
+        graphics.DrawImageUnscaled(image, (int)location.X, (int)location.Y);
+      }
+      finally
+      {
+        if (graphics != null)
+        {
+          graphics.Dispose();
+          graphics = null;
+        }
+        // The DC is released even when drawing fails, so it cannot leak.
+        JNSO.a(JNSO.sl(), screenDC);
+      }
+    }
+    public Graphics a()
+    {
+      return Graphics.FromImage(this.image);
+    }
+    /// <summary>
+    /// Restores the saved background at the last drawn bounds. It does nothing if no image has been
+    /// drawn yet.
+    /// </summary>
+    public void qz()
+    {
+      IntPtr screenDC = IntPtr.Zero;
+      IntPtr window = IntPtr.Zero;
+      System.Drawing.Graphics graphics = null;
+      try
+      {
+        if (background != null)
+        {
+          window = JNSO.sl();
+          screenDC = JNSO.a(window);
+
+          graphics = System.Drawing.Graphics.FromHdc(screenDC);
+          graphics.DrawImageUnscaled(background, bounds.X, bounds.Y);
+
+        }
+      }
+      finally
+      {
+        if (graphics != null)
+        {
+          graphics.Dispose();
+        }
+        JNSO.a(window, screenDC);
+      }
+    }
+    private Bitmap CaptureArea(IntPtr sourceDC, int x, int y, int width, int height)
+    {
+      Bitmap bitmap;
+      Graphics graphics = null;
+      IntPtr targetDC = IntPtr.Zero;
+      try
+      {
+        bitmap = new Bitmap(width, height);
+        graphics = Graphics.FromImage(bitmap);
+        targetDC = graphics.GetHdc();
+        // Copies the screen pixels into the bitmap. 0x00CC0020 is the raster operation SRCCOPY.
+        JNSO.a(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
+      }
+      finally
+      {
+        if (graphics != null)
+        {
+          // ReleaseHdc needs unmanaged-code permission, so it is asserted only for that call and
+          // reverted straight afterwards.
+          SecurityPermission permission = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
+          permission.Assert();
+          try
+          {
+            graphics.ReleaseHdc(targetDC);
+          }
+          finally
+          {
+            CodeAccessPermission.RevertAssert();
+          }
+          graphics.Dispose();
+          graphics = null;
+        }
+      }
+      return bitmap;
+    }
+    /// <summary>
+    /// Frees both bitmaps. After this call, drawing again needs a new image.
+    /// </summary>
+    public void b()
+    {
+      if (this.image != null)
+      {
+        this.image.Dispose();
+        this.image = null;
+      }
+      if (background != null)
+      {
+        background.Dispose();
+        this.background = null;
+      }
+    }
+  }
+}

@@ -1,0 +1,204 @@
+namespace Janus.Windows.CalendarCombo
+{
+	using System;
+	using System.Drawing;
+	using System.Windows.Forms;
+
+	/// <summary>
+	/// Drop-down calendar.
+	/// </summary>
+	internal class JNSR : Calendar
+	{
+		private IntPtr hwndFocus = IntPtr.Zero;
+		private Timer t;
+		private bool bDoubleClick;
+
+		#region Constructor
+		/// <summary>
+		/// Constructor
+		/// </summary>
+		/// <param name="calendarCombo"></param>
+		internal JNSR(CalendarCombo calendarCombo) : base()
+		{
+			this.m_CalendarCombo = calendarCombo;
+		}
+		#endregion
+
+		/// <summary>
+		/// Wndproc
+		/// </summary>
+		/// <param name="msg"></param>
+		protected override void WndProc(ref Message msg)
+		{
+			const int WM_CAPTURECHANGED = 0x215;
+
+			// When capture is lost after a double click, the message filter is restored so clicks
+			// outside still close the popup.
+			if (msg.Msg == WM_CAPTURECHANGED)
+			{
+				base.WndProc(ref msg);
+				if (this.bDoubleClick && msg.LParam == IntPtr.Zero && this.Visible)
+				{
+					JNSM.SetMessageFilter(this, true);
+					this.bDoubleClick = false;
+					return;
+				}
+			}
+			else
+			{
+				// Cancel-mode, sent for example when another window takes over, closes the popup
+				// as cancelled.
+				if (msg.Msg == 0x1F)	// WM_CANCELMODE
+				{
+					this.UnDrop(true);
+					base.WndProc(ref msg);
+					return;
+				}
+				else
+					base.WndProc(ref msg);
+			}
+		}
+
+		#region Drop
+		/// <summary>
+		/// Drop List
+		/// </summary>
+		/// <param name="rect"></param>
+		/// <param name="owner"></param>
+		/// <param name="columns"></param>
+		/// <param name="rows"></param>
+		protected internal override void Drop(Rectangle rect, object owner, int columns, int rows)
+		{
+			this.m_dropped = true;
+			this.m_Owner = (JNSE)owner;
+			ComputeDroppedControlSize(columns, rows);
+			base.ClearSelected();
+			base.RefreshItems(true);
+			// Removing the managed parent and setting a null native parent makes the popup a
+			// top-level window that is not clipped by the form.
+			this.Parent = null;
+			this.hwndFocus = JNSO.SetParent(this.Handle, IntPtr.Zero);
+			// Insert-after -1 puts it topmost; the flags keep the current size and position and
+			// show the window.
+			JNSO.SetWindowPos(this.Handle, (IntPtr)(-1), 0, 0, 0, 0, 0x43);
+
+			// Right-aligns the popup with the owner rectangle and places it just below it.
+			int x = rect.Right - this.Bounds.Width;
+			int y = rect.Bottom;
+
+			Point pt = new Point(x, y);
+
+			if (pt.X + this.Width > SystemInformation.VirtualScreen.Right)
+				pt.X = SystemInformation.VirtualScreen.Right - this.Width;
+			if (pt.X < SystemInformation.VirtualScreen.Left)
+				pt.X = SystemInformation.VirtualScreen.Left;
+			if (pt.Y + this.Height > SystemInformation.VirtualScreen.Bottom)
+			{
+				// It opens above the owner only when there is more room above than below;
+				// otherwise its height is cut to fit below.
+				if (rect.Y > SystemInformation.VirtualScreen.Bottom - rect.Bottom)
+				{
+					pt.Y = rect.Y - this.Height;
+					if (pt.Y < SystemInformation.VirtualScreen.Top)
+					{
+						pt.Y = SystemInformation.VirtualScreen.Top;
+						// With too little room above as well, it is pinned to the top and its
+						// height is cut to the space above the owner.
+						this.Height = rect.Y;
+					}
+				}
+				else
+					this.Height = SystemInformation.VirtualScreen.Bottom - rect.Bottom;
+			}
+			this.Location = pt;
+			base.RefreshItems(true);
+			this.Visible = true;
+			this.Update();
+		}
+		#endregion
+
+		#region UnDrop
+		/// <summary>
+		/// Undropped list
+		/// </summary>
+		protected internal override void UnDrop(bool cancel)
+		{
+			if (!m_dropped)
+				return;
+
+			// Closing and notifying are split so UnDrop2 can hide the popup without telling the
+			// owner.
+			this.UnDrop2(cancel);
+
+            this.m_dropped = false;
+
+            if (this.m_Owner != null)
+            {
+                this.m_Owner.OnDropListHide(cancel);
+                this.m_Owner = null;
+            }
+        }
+
+		internal void UnDrop2(bool cancel)
+		{
+			this.m_dropped = false;
+			this.Hide();
+
+			// Returns the popup to its previous native parent before the managed parent is set
+			// again.
+			JNSO.SetParent(this.Handle, this.hwndFocus);
+			this.Parent = this.m_CalendarCombo;
+
+			JNSM.SetMessageFilter(this, false);
+			this.hwndFocus = IntPtr.Zero;
+		}
+		#endregion
+
+		/// <summary>
+		/// CreateParams
+		/// </summary>
+		protected override CreateParams CreateParams
+		{
+			get
+			{
+				CreateParams param = base.CreateParams;
+				// This extended style keeps the popup window out of the taskbar and the task
+				// switcher.
+				param.ExStyle |= 0x80;
+				return param;
+			}
+		}
+
+		/// <summary>
+		/// Override OnMouseUp
+		/// </summary>
+		/// <param name="e"></param>
+		protected override void OnMouseUp(MouseEventArgs e)
+		{
+			base.OnMouseUp (e);
+
+			// The filter is armed after a short delay so that this same click is not taken for a
+			// click outside.
+			if (base.Visible && this.m_dropped)
+			{
+				t = new Timer();
+				t.Interval = 20;
+				t.Tick += new EventHandler(HandleElapsed);
+				t.Enabled = true;
+			}
+		}
+
+		private void HandleElapsed(object sender, EventArgs e)
+		{
+			if (base.Visible)
+				JNSM.SetMessageFilter(this, true);
+			if (t != null)
+			{
+				// The timer runs only once; it is stopped and disposed on its first tick.
+				t.Tick -= new EventHandler(HandleElapsed);
+				t.Dispose();
+				t = null;
+			}
+		}
+	}
+}

@@ -1,0 +1,55 @@
+using System.Drawing;
+
+namespace Janus.Windows.TimeLine
+{
+	public interface IFilterCondition
+	{
+		TimeLineFilterCondition FilterCondition { get; }
+	}
+
+	public interface ITimeLineObject
+	{
+		ItemType ItemType { get; }
+
+		TimeLineItem Item { get; }
+
+		TimeLineGroupRow GroupRow { get; }
+
+		bool Selected { get; }
+	}
+
+	internal interface JNSAA
+	{
+		TimeLine TimeLine { get; }
+	}
+
+	/// <summary>
+	/// Called when a drop-down list closes. cancel tells whether the choice is discarded.
+	/// </summary>
+	internal interface JNSAC
+	{
+		void OnDropListHide(bool cancel);
+	}
+
+	internal interface JNSAK
+	{
+		TimeLine TimeLine { get; }
+
+		/// <summary>
+		/// Implementers redraw working-time shading after hour ranges change.
+		/// </summary>
+		void InvalidateWorkingTime();
+	}
+
+	internal interface JNSAL
+	{
+		TimeLine TimeLine { get; }
+	}
+
+	internal interface JNSH
+	{
+		Pen FlatBorderPen { get; }
+
+		void OnControlStyleChanged();
+	}
+}

@@ -1,0 +1,180 @@
+using System;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using System.Security;
+using System.Security.Permissions;
+
+namespace Janus.Windows.TimeLine
+{
+	/// <summary>
+	/// Represents a month calendar drop down.
+	/// </summary>
+	internal class JNSAP : Calendar
+	{
+		IntPtr parenthWnd_ = IntPtr.Zero;		
+		JNSAC owner;
+		bool propagateMessage_;
+		System.Windows.Forms.Timer tmrLeftButtonUp_;
+
+		internal JNSAP(TimeLine timeLine)
+		{
+            this.timeLine = timeLine;
+		}
+
+		/// <summary>
+		/// Overrides the windows procedure.
+		/// </summary>
+		/// <param name="msg"></param>
+		protected override void WndProc(ref Message msg)
+		{
+			// Once the base handler has run, a pending flag and a zero LParam make the calendar
+			// take capture back while it is still shown; the flag is cleared so this happens once.
+			if (msg.Msg == 0x0215)
+			{
+				base.WndProc (ref msg);
+				if (propagateMessage_ && msg.LParam == IntPtr.Zero && Visible)
+				{
+					JNSAG.b(this, true);
+					propagateMessage_ = false;
+				}
+			}
+			else if (msg.Msg == 0x001F)
+			{
+				UnDrop(true);
+				base.WndProc (ref msg);
+			}
+			else
+			{
+				base.WndProc(ref msg);
+			}
+		}
+
+		/// <summary>
+		/// Drops the calendar.
+		/// </summary>
+		/// <param name="rect">Calendar drop location.</param>
+		/// <param name="owner">Owner</param>
+        protected override internal void Drop(Rectangle rect, object owner)
+		{
+			// The dropped flag is set first because UnDrop and the mouse-up handler do nothing
+			// while it is false.
+			this.sc = true;
+			this.owner = (JNSAC) owner;
+			l();
+			ComputeDroppedControlSize();
+
+			// Parent
+			parenthWnd_ = JNSAI.a(Handle, IntPtr.Zero);
+
+			// Layout
+			Point pt = new Point(rect.X - 1, rect.Top);
+			// The position is kept on the virtual screen; when the calendar would run past the
+			// bottom edge, it opens above the drop rectangle instead.
+			if (pt.X + Width > SystemInformation.VirtualScreen.Width)
+				pt.X = SystemInformation.VirtualScreen.Width - Width;
+			if (pt.X < SystemInformation.VirtualScreen.Left)
+				pt.X = SystemInformation.VirtualScreen.Left;
+			if (pt.Y + Height > SystemInformation.VirtualScreen.Height)
+				pt.Y = rect.Y - Height;
+
+			Location = pt;
+
+			// Activate
+			c(true);
+			Visible = true;
+			this.Update();
+		}
+
+		/// <summary>
+		/// Undrops the calendar.
+		/// </summary>
+		/// <param name="cancel">Determines whether the user selection should be cancelled.</param>
+		protected override internal void UnDrop(bool cancel)
+		{
+			// A second UnDrop, or one before Drop, returns here, so the owner is notified at most
+			// once per drop.
+			if (!sc)
+				return;
+
+			HideDropDown(cancel);
+
+			this.sc = false;
+			
+			// The owner is cleared after notifying so a later close cannot reach a stale owner.
+			if (owner != null)
+			{
+				owner.OnDropListHide(cancel);
+				owner = null;
+			}	
+		}
+
+		/// <summary>
+		/// Restores the saved parent, releases capture and clears the saved handle; the owner is
+		/// not notified here.
+		/// </summary>
+		internal void HideDropDown(bool immediate)
+		{
+			this.sc = false;
+
+			Hide();
+			JNSAI.a(Handle, parenthWnd_);
+			JNSAG.b(this, false);
+			parenthWnd_ = IntPtr.Zero;			
+		}
+
+		/// <summary>
+		/// Overrides <see cref="CreateParams"/>
+		/// </summary>
+		protected override CreateParams CreateParams
+		{
+			get
+			{
+				CreateParams p = base.CreateParams;
+				// 0x80 is WS_EX_TOOLWINDOW, which keeps the pop-up out of the taskbar and the
+				// Alt+Tab list.
+				p.ExStyle |= 0x00000080;
+				return p;
+			}
+		}
+
+		/// <summary>
+		/// Overrides OnMouseUp.
+		/// </summary>
+		/// <param name="e">Event information.</param>
+		protected override void OnMouseUp(MouseEventArgs e)
+		{
+			base.OnMouseUp(e);
+
+			// Defers activation.
+			if (Visible && this.sc)
+			{
+				// Each mouse-up while dropped creates a new timer; the Tick handler disposes it
+				// after one run, about 20 ms later.
+				tmrLeftButtonUp_ = new System.Windows.Forms.Timer();
+				tmrLeftButtonUp_.Interval = 20;
+				tmrLeftButtonUp_.Tick += new EventHandler(tmrLeftButtonUp__Click);
+				tmrLeftButtonUp_.Enabled = true;
+			}
+		}
+
+		/// <summary>
+		/// Handles the Tick event of the LeftButtonUpTimer.
+		/// </summary>
+		/// <param name="sender">Event source.</param>
+		/// <param name="e">Event information.</param>
+		private void tmrLeftButtonUp__Click(object sender, EventArgs e)
+		{
+			if (Visible)
+			{
+				JNSAG.b(this, true);
+			}
+
+			if (tmrLeftButtonUp_ != null)
+			{				
+				tmrLeftButtonUp_.Dispose();
+				tmrLeftButtonUp_ = null;
+			}
+		}
+	}
+}

@@ -1,0 +1,74 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Janus.Windows.TimeLine
+{
+	/// <summary>
+	/// Represents a month list drop down.
+	/// </summary>
+	internal class JNSAQ : JNSAF
+	{
+		IntPtr parenthWnd_ = IntPtr.Zero;
+
+		internal JNSAQ()
+		{
+		}
+
+		/// <summary>
+		/// Overrides <see cref="CreateParams"/>
+		/// </summary>
+		protected override CreateParams CreateParams
+		{
+			get
+			{
+				CreateParams p = base.CreateParams;
+				p.ExStyle |= 0x00000080;
+				return p;
+			}
+		}
+
+		/// <summary>
+		/// Drops the month list.
+		/// </summary>
+		/// <param name="pt">Drop location.</param>
+		/// <param name="szHeader">Size of the header.</param>
+		/// <param name="month">Month shown in the middle of the list.</param>
+		internal override void Drop(Point pt, Size szHeader, DateTime month)
+		{
+			tq = true;
+			tp = szHeader.Height;
+			// The list opens three header rows above the drop point so the given month falls in
+			// the middle of seven rows; a 20 px header gives 7*20+2 = 142 px.
+			pt.Y = pt.Y - tp * 3 - 1;
+			szHeader.Height = szHeader.Height * 7 + 2;
+			Size = szHeader;
+			// The first row shows three months before the requested month.
+			a(month.AddMonths(-3));
+
+			// Parent
+			parenthWnd_ = JNSAI.a(Handle, IntPtr.Zero);
+
+			Location = pt;
+			Visible = true;
+			JNSAG.b(this, true);
+		}
+
+		/// <summary>
+		/// Undrops the month list.
+		/// </summary>
+		/// <param name="cancel">Determines whether the user selection should be cancelled.</param>
+		internal override void UnDrop(bool cancel)
+		{
+			// The saved parent is restored before capture is released, and the result is passed to
+			// tk only when tk is set.
+			JNSAI.a(Handle, parenthWnd_);
+			tj.Enabled = false;
+			JNSAG.b(this, false);
+			tq = false;
+
+			if (tk != null)
+				tk.a(b());
+		}
+	}
+}

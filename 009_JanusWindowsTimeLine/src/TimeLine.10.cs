@@ -1,0 +1,1507 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Drawing.Design;
+using System.Windows.Forms;
+using Janus.Windows.TimeLine.Design;
+using Janus.Windows.TimeLine.Internal;
+using System.Globalization;
+using Janus.Windows.Common;
+using System.ComponentModel;
+using Janus.Windows.Common.Layouts;
+
+namespace Janus.Windows.TimeLine
+{
+	/// <summary>
+	/// Represents a TimeLine control.
+	/// </summary>
+	public partial class TimeLine : ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl, IJanusFieldOwner, ITextBoxOwner
+	{
+		#region Private Members
+
+		#endregion
+
+		#region Constructors
+		#endregion
+
+		#region Вabstract Properties
+		#endregion
+
+		#region Вabstract Methods
+		#endregion
+
+		#region Events
+
+		#region EditEnd
+		#endregion
+
+		#region EditStart
+		#endregion
+
+		#region GroupsChanged
+		#endregion
+
+		#region ItemDoubleClick
+		#endregion
+		#endregion
+
+		#region Methods
+
+		#region Internal Methods
+
+		/// <summary>
+		/// Rebuilds the selection for the zone returned by a(afj). The scale zones pass yg with
+		/// that tier's Interval and Count to b, and the items zone picks a row. base.Invalidate
+		/// runs at the end, except on the early return below.
+		/// </summary>
+		private void ae()
+		{
+			FocusZone zone = a( afj );
+			b( zone );
+			if ( zone == FocusZone.MiddleTierScale )
+			{
+				ado = false;
+				// The top and middle tiers empty abf; the bottom tier branch leaves abf as it is.
+				abf.Clear();
+
+				b(
+				a( yg, MiddleTier.Interval, MiddleTier.Count ) );
+			}
+			else if ( zone == FocusZone.TopTierScale )
+			{
+				ado = false;
+				abf.Clear();
+
+				b( a( yg, TopTier.Interval, TopTier.Count ) );
+			}
+			else if ( zone == FocusZone.Items )
+			{
+				adp.b( true );
+				adq = DateTime.MinValue;
+				ado = false;
+
+				// Rows are walked only when yz has entries and aeo is set. With yz empty, aeo.b()
+				// is passed to b with -1 instead.
+				if ( yz.Count > 0 && aeo != null )
+				{
+					JNSQ row = aeo;
+					if ( row.a() != RowType.Group )
+					{
+						// adm takes the non-group row before g() replaces it. If g() yields null,
+						// the fallback call is made and the method returns before base.Invalidate.
+						adm = row;
+						row = g();
+
+						if ( row == null )
+						{
+							b( null, yg, aeo.b(), -1 );
+							return;
+						}
+
+						// When row.b() is less than base.n().h(), row.b() is passed to base.n().e.
+						if ( row.b() < base.n().h() )
+						{
+							base.n().e(row.b());
+						}
+					}
+
+					// adn is cleared, and adm is overwritten with the row finally chosen.
+					adn = null;
+					adm = row;
+
+					b( row );
+				}
+				else if ( aeo != null )
+				{
+					b( null, yg, aeo.b(), -1 );
+				}
+			}
+			else if ( zone == FocusZone.BottomTierScale )
+			{
+				ado = false; 
+				b( a( yg, BottomTier.Interval, BottomTier.Count ) );
+			}
+			base.Invalidate();
+		}
+		
+		/// <summary>
+		/// True when (x, y) lies in a band spanning the full client width from its top. With one
+		/// tier the band's height is BottomTier.a(); with more tiers it ends at the bottom edge of
+		/// MiddleTier.a().
+		/// </summary>
+		private bool c( int x, int y )
+		{
+			Rectangle r = new Rectangle( ClientRectangle.Left, ClientRectangle.Top
+				, ClientRectangle.Width , 0 );
+			if ( TimescaleTiers == TimescaleTiers.OneTier )
+			{
+				r.Height = aee.a();
+			}
+			else
+			{
+				r.Height = aed.a().Bottom;
+			}
+
+			if ( r.Contains( x, y ) ) { return true; }
+
+			return false;
+		}
+
+		#endregion
+
+		#region | Вevents |
+
+		/// <summary>
+		/// Raises the <see cref="E:System.Windows.Forms.Control.MouseUp"/> event.
+		/// </summary>
+		/// <param name="e">A <see cref="T:System.Windows.Forms.MouseEventArgs"/> that contains the event data.</param>
+		protected override void OnMouseUp( MouseEventArgs e )
+		{
+			base.OnMouseUp( e );
+
+			// base.OnMouseUp raises MouseUp first, so handlers still see adl and ado as they were
+			// during the press. Both are reset only afterwards.
+			adl = Point.Empty;
+			ado = false; 
+		} 
+
+		private void d( bool activate )
+		{
+			xy.a( b( ThemedArea.DropDownCalendar ) );
+			xy.a( a( ThemedArea.DropDownCalendar ) );
+			xy.b( FirstDayOfWeek );
+
+			Rectangle r = ClientRectangle;
+			r.Width = 200;
+			r.Location = PointToScreen( Cursor.Position );
+			r.Location = Cursor.Position;
+			// Any exception from xy.f(yg) is discarded, so the drop-down still opens.
+			try
+			{
+				xy.f( yg );
+			}
+			catch
+			{
+			}
+
+			yf = true;
+			xy.Drop( r,
+				this );
+
+			JNSAG.b( xy,
+				activate );
+			// CalendarDropDown is raised only after the calendar has been dropped and passed to
+			// JNSAG.b.
+			OnCalendarDropDown( EventArgs.Empty );
+		} 
+		#endregion
+
+		#region | Вscrolling |
+		#endregion
+
+		#region Public Methods
+
+		/// <summary>
+		/// Gets the <see cref="DateTime"/> object corresponding to the current position of the mouse pointer.
+		/// </summary>
+		/// <returns>The <see cref="DateTime"/> object corresponding to the current position of the mouse pointer, or 
+		/// <see cref="DateTime.MinValue"/> if the mouse pointer does not lay on the TimeLine's control display area.</returns>
+		public DateTime GetDateTimeAt()
+		{
+			// Cursor.Position is in screen coordinates; PointToClient converts it to the client
+			// coordinates the overloads test.
+			Point p = Cursor.Position;
+			p = PointToClient( p );
+
+			return GetDateTimeAt( p );
+		}
+
+		/// <summary>
+		/// Gets the <see cref="DateTime"/> object at the specified screen coordinates.
+		/// </summary>
+		/// <param name="pt">A <see cref="Point"/> containing the coordinates where the <see cref="DateTime"/> object is to be retrieved.</param>
+		/// <returns>The <see cref="DateTime"/> object at the specified coordinates, or <see cref="DateTime.MinValue"/> if the 
+		/// pointer coordinates does not lay on the TimeLine's control display area.</returns>
+		public DateTime GetDateTimeAt( Point pt )
+		{
+			// pt is tested against ClientRectangle, so it is read in client coordinates. Points
+			// outside return DateTime.MinValue, which callers must check for.
+			if ( !ClientRectangle.Contains( pt ) )
+			{
+				return DateTime.MinValue;
+			}
+
+			return GetDateTimeAt( pt.X, pt.Y );
+		}
+
+		/// <summary>
+		/// Gets the <see cref="DateTime"/> object at the specified screen coordinates.
+		/// </summary>
+		/// <param name="x">A <see cref="Int32"/> value indicating the X screen coordinate.</param>
+		/// <param name="y">A <see cref="Int32"/> value indicating the Y screen coordinate.</param>
+		/// <returns>The <see cref="DateTime"/> object at the specified coordinates, or <see cref="DateTime.MinValue"/> if the 
+		/// pointer coordinates does not lay on the TimeLine's control display area.</returns>
+		public DateTime GetDateTimeAt( int x, int y )
+		{
+			if ( !ClientRectangle.Contains( x, y ) )
+			{
+				return DateTime.MinValue;
+			}
+
+			// Only x decides the date; y counts only for the bounds test.
+			return e( x );
+		}
+
+		/// <summary>
+		/// Gets the <see cref="DateTime"/> object at the specified coordinates.
+		/// </summary>
+		/// <param name="x">A <see cref="Int32"/> value indicating the X screen coordinate.</param>
+		/// <param name="y">A <see cref="Int32"/> value indicating the Y screen coordinate.</param>
+		/// <param name="roundDate">A <see cref="bool"/> value indicating if the datetime object will snap to the bottom tier
+		/// timeline scale default value.</param>
+		/// <returns></returns>
+		public DateTime GetDateTimeAt( int x, int y, bool roundDate )
+		{
+			if ( !ClientRectangle.Contains( x, y ) )
+			{
+				return DateTime.MinValue;
+			}
+
+			DateTime date = e( x );
+			if ( roundDate )
+			{
+				// Rounding is applied after e(x), using BottomTier's Interval and Count.
+				date = this.a( date, BottomTier.Interval, BottomTier.Count );
+			}
+
+			return date;
+		}
+
+		#endregion
+
+		#region Internal Methods
+
+		/// <summary>
+		/// Maps a client x to a date. f is the offset of x from ClientRectangle.Left divided by yh,
+		/// and the result is counted from yg. Only x is used; the public callers check bounds
+		/// first.
+		/// </summary>
+		private DateTime e( int x )
+		{
+			float f = x;
+
+			f -= ClientRectangle.Left;
+			if ( BottomTier.Interval == TimeLineInterval.Year )
+			{
+				// The Year scale shifts the offset by one pixel before dividing; the other
+				// intervals use the raw offset.
+				f += 1f;
+			}
+
+			DateTime result = yg;
+			f /= yh;
+
+			if ( BottomTier.Interval == TimeLineInterval.Year )
+			{
+				// (int)f truncates toward zero, so a negative offset gives a negative whole part
+				// and a negative fraction.
+				result = result.AddYears( ( int )f * BottomTier.Count );
+
+                // For Year, the whole part of f times Count adds years, and the fraction is taken
+                // as a share of the days in the year reached.
+                result = result.AddDays((double)((f - (int)f) * CultureInfo.CurrentCulture.Calendar.GetDaysInYear(result.Year)));
+			}
+			else if ( BottomTier.Interval == TimeLineInterval.Month )
+			{
+				result = result.AddMonths( ( int )f * BottomTier.Count );
+
+				// Example with Count 1 and f 1.5: one month is added, then half the days of the
+				// month reached, so 15 days for a 30-day month. The day count comes from the month
+				// after AddMonths, not from the starting month.
+				float fraction = ( f - ( int )f ) * BottomTier.Count;
+
+				result = result.AddDays( fraction * DateTime.DaysInMonth( result.Year, result.Month ) );
+			}
+			else
+			{
+				// Other intervals are linear with acl seconds per unit of f. For example, acl 3600
+				// and f 2.25 add 8100 seconds.
+				result = result.AddSeconds( acl * f );
+			}
+
+			return result;
+		}
+
+		/// <summary>
+		/// Same unit arithmetic as e(int), but counted from date, so units need not come from a
+		/// pixel offset.
+		/// </summary>
+		private DateTime a( DateTime date, float units )
+		{ 
+			if ( BottomTier.Interval == TimeLineInterval.Year )
+			{
+				date = date.AddYears( ( int )units * BottomTier.Count );
+
+				date = date.AddDays( ( units - ( int )units ) * CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year ) );
+			}
+			else if ( BottomTier.Interval == TimeLineInterval.Month )
+			{
+				date = date.AddMonths( ( int )units * BottomTier.Count );
+
+				float fraction = ( units - ( int )units ) * BottomTier.Count;
+
+				date = date.AddDays( fraction * DateTime.DaysInMonth( date.Year, date.Month ) );
+			}
+			else
+			{
+				date = date.AddSeconds( acl * units );
+			}
+
+			return date;
+		}
+
+		/// <summary>
+		/// Gets the timelineitem control where the specified data object is bound to.
+		/// </summary>
+		/// <param name="dataRow">The object data-bound to the TimeLineItem.</param>
+		/// <returns>The TimeLineItem object, or null if it does not exist.</returns>
+		public TimeLineItem GetItem( object dataRow )
+		{
+			// While aar is set, lookup throws InvalidOperationException instead of searching.
+			if ( aar )
+			{
+				throw new InvalidOperationException();
+			}
+
+			if ( dataRow == null )
+			{
+				return null;
+			}
+
+			foreach ( TimeLineItem item in abe )
+			{
+				object boundRow = item.DataRow;
+				// A DataRowView entry matches either the view itself or its underlying DataRow, so
+				// callers may pass either. Other entries match through dataRow.Equals. The first
+				// match wins.
+				if ( boundRow is System.Data.DataRowView )
+				{
+					if ( boundRow.Equals( dataRow ) )
+					{
+						return item;
+					}
+					else if ( ( ( System.Data.DataRowView ) boundRow ).Row.Equals( dataRow ) )
+					{
+						return item;
+					}
+				}
+				else
+				{
+					if ( dataRow.Equals( boundRow ) )
+					{
+						return item;
+					}
+				}
+			}
+
+			return null;
+		} 
+
+		#endregion
+
+		#region Properties
+
+		/// <summary>
+		/// Gets the object representing the date range of the current selection.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Hidden )]
+		[Browsable( false )]
+		public DateRange SelectedRange
+		{
+			get
+			{
+				return adp;
+			}
+			set
+			{
+				// Only Start and End are compared, so a value with the same bounds is ignored and
+				// nothing repaints. On a change, only the BottomTier.a() area is invalidated.
+				if ( adp.Start != value.Start || adp.End != value.End )
+				{
+					adp = value;
+
+					b( FocusZone.BottomTierScale ); 
+					base.Invalidate( BottomTier.a() );
+				}
+			}
+		}
+
+
+		private int e( bool previous )
+		{
+			return this.a( adp.Start, previous );
+		}
+
+		/// <summary>
+		/// Returns a span in seconds for date. In the top and middle scale zones the tier's
+		/// Interval is used without its Count. Any other zone defers to b, which applies
+		/// BottomTier.Count. previous selects the year or month before date.
+		/// </summary>
+		private int a( DateTime date, bool previous )
+		{
+			if ( afj == FocusZone.TopTierScale
+				|| afj == FocusZone.MiddleTierScale )
+			{
+				TimeLineInterval interval = TopTier.Interval;
+				if ( afj == FocusZone.MiddleTierScale )
+				{
+					interval = MiddleTier.Interval;
+				}
+				switch ( interval )
+				{
+					case TimeLineInterval.Year:
+						if ( previous )
+						{
+							return CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year - 1 ) * 3600 * 24;
+						}
+						else
+						{
+							return CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year ) * 3600 * 24;
+						}
+					case TimeLineInterval.Month:
+						if ( previous )
+						{
+							if ( date.Month == 1 )
+							{
+								return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year - 1, date.Month ) * 3600 * 24;
+							}
+							else
+							{
+                                return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth(date.Year, date.Month - 1) * (3600 * 24);
+							}
+						}
+						else
+						{
+							return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year, date.Month ) * 3600 * 24;
+						}
+					case TimeLineInterval.Week:
+						return 3600 * 24 * 7;
+					case TimeLineInterval.Day:
+						return 3600 * 24;
+					case TimeLineInterval.Hour:
+						return 1440;
+					case TimeLineInterval.Minute:
+						return 60;
+					default:
+						return 1;
+				}
+			}
+			else
+			{
+				return b( date, previous );
+			}
+		}
+
+		private int b( DateTime date, bool previous )
+		{
+			if ( BottomTier.Interval == TimeLineInterval.Year )
+			{
+				if ( previous )
+				{
+					// The product is int arithmetic: 366 days is 31,622,400 seconds, so a Count
+					// above 67 passes int.MaxValue and wraps in an unchecked context. For Month,
+					// 31 days is 2,678,400 seconds, so the limit is a Count of 801.
+					return CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year - 1 ) * 3600 * 24 * BottomTier.Count;
+				}
+				else
+				{
+					return CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year ) * 3600 * 24 * BottomTier.Count;
+				}
+			}
+			else if ( BottomTier.Interval == TimeLineInterval.Month )
+			{
+				if ( previous )
+				{
+					if ( date.Month == 1 )
+					{
+						// January steps back to December of the previous year, so GetDaysInMonth
+						// is never asked for month 0, which would throw
+						// ArgumentOutOfRangeException.
+						return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year - 1, 12 ) * 3600 * 24 * BottomTier.Count;
+					}
+					return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year, date.Month - 1 ) * 3600 * 24 * BottomTier.Count;
+				}
+				else
+				{
+					return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year, date.Month ) * 3600 * 24 * BottomTier.Count;
+				}
+			}
+			else
+			{
+				// Intervals other than Year and Month return acl as is, whatever date and previous
+				// are.
+				return acl;
+			}
+		}
+
+		private int af()
+		{
+			if ( adp.Start != DateTime.MinValue )
+			{
+				// Seconds from Start to End of the selected range, truncated to int. The result is
+				// 0 when Start is DateTime.MinValue. A span beyond about 68 years (2^31 seconds)
+				// does not fit in int.
+				return ( int ) adp.End.Subtract( adp.Start ).TotalSeconds;
+			}
+
+			return 0;
+		}
+
+		internal void b( JNSQ row )
+		{
+			TimeLineGroupRow selectedGroup = abf.a( row.a().b() );
+			if ( aca )
+			{
+				// ModifierKeys is compared with ==, so only Ctrl alone or Alt alone counts;
+				// Ctrl+Shift falls through to single selection.
+				if ( Control.ModifierKeys == Keys.Control || Control.ModifierKeys == Keys.Alt )
+				{
+					if ( selectedGroup != null )
+					{
+						b( selectedGroup );
+						base.Invalidate();
+						return;
+					}
+
+					foreach ( TimeLineGroupRow r in aao )
+					{
+						if ( r.Group.Index == row.c() )
+						{
+							// A group row qualifies when its Group.Index equals row.c() and
+							// JNSAG.a reports its Value equal to row.a().b(). Every such row is
+							// passed to a, so several can be added in one call.
+							if ( JNSAG.a( r.Value, row.a().b(), null, true ) == 0 )
+							{
+								r.a( row );
+								this.a( r );
+							}
+						}
+					}
+					base.Invalidate();
+					return;
+				}
+			}
+
+			// When the row already has a group row in abf, row.a() is true and abf holds exactly
+			// one entry, the method returns without clearing abf.
+			if ( selectedGroup != null )
+			{
+				if ( row.a() )
+				{
+					if ( abf.Count == 1 )
+					{
+						return;
+					}
+				}
+			}
+
+			if ( abf != null )
+			{
+				abf.Clear();
+			}
+
+			foreach ( TimeLineGroupRow r in aao )
+			{
+				if ( r.Group.Index == row.c() )
+				{
+					if ( JNSAG.a( r.Value, row.a().b(), null, true ) == 0 )
+					{
+						r.a( row );
+						this.a( r );
+					}
+				}
+			}
+			base.Invalidate();
+		}
+
+		internal void q( TimeLineItem item )
+		{
+			if ( aca )
+			{
+				// Same modifier rule: Ctrl alone or Alt alone toggles item.Selected and leaves
+				// other entries untouched.
+				if ( Control.ModifierKeys == Keys.Control || Control.ModifierKeys == Keys.Alt )
+				{
+					item.Selected = !item.Selected;
+					base.Invalidate();
+					return;
+				}
+			}
+
+			// With item.akg set and exactly one entry in abf, the selection is kept as it is, and
+			// p(item) is called only when AllowEdit is true.
+			if ( item.akg )
+			{
+				if ( abf.Count == 1 )
+				{
+					if ( AllowEdit )
+					{
+						p( item );
+					}
+					base.Invalidate();
+					return;
+				}
+			}
+
+			if ( abf != null )
+			{
+				abf.Clear();
+			}
+			// abf is emptied before a(item), so earlier entries are dropped.
+			this.a( item );
+			base.Invalidate();
+		} 
+
+		#endregion
+
+		#region | Вhelpers |
+
+		protected override void OnDoubleClick( EventArgs e )
+		{
+			// When ad() returns non-null, p(null) runs before the row under the cursor is
+			// hit-tested.
+			if ( ad() != null )
+			{
+				p( null );
+			}
+
+			Point pt = PointToClient( Cursor.Position );
+			JNSQ row = this.a( pt.X, pt.Y );
+
+			if ( row != null )
+			{
+				if ( row.a() == RowType.Group || row.a() != null )
+				{
+					// Double-clicks inside row.c() are ignored here; base.OnDoubleClick still runs
+					// at the end.
+					if ( !row.c().Contains( pt.X, pt.Y ) )
+					{
+						if ( row.a() != null )
+						{
+							if ( AllowExpandRowHeader )
+							{
+								// The header starts GroupIndent times row.c() from the left. For
+								// example, an indent of 20 and row.c() of 2 give Left + 40, and
+								// only points strictly between that and that plus RowHeaderWidth
+								// count.
+								int left = ClientRectangle.Left + ael * row.c();
+								if ( pt.X > left && pt.X < left + RowHeaderWidth )
+								{
+									row.a().a().a( !row.a().a().a() );
+									K();
+								}
+							}
+						}
+						else
+						{
+							// t() and H() run after the toggle and before the repaint.
+							row.a().a( !row.c() );
+
+							t();
+							H();
+							base.Invalidate();
+						}
+					}
+				}
+			}
+
+			// Raised after the toggle, so DoubleClick handlers see the new state.
+			base.OnDoubleClick( e );
+		}		
+		#endregion
+
+		#endregion
+
+		#region | Public Methods |
+
+		/// <summary>
+		/// Determines if the TimeLine's property should be serialized at design-time.
+		/// </summary>
+		/// <returns>True if the property should be serialized, false otherwise.</returns>
+		public bool ShouldSerializeBackColor()
+		{
+			// The designer pairs ShouldSerializeBackColor and ResetBackColor by name. Both must
+			// use SystemColors.Window, or a reset value would still be serialized.
+			return !this.BackColor.Equals( SystemColors.Window );
+		}
+
+		/// <summary>
+		/// Force the TimeLine's BackColor property to be reset to it's default value.
+		/// </summary>
+		public void ResetBackColor()
+		{
+			this.BackColor = SystemColors.Window;
+		}
+		#endregion
+
+		#region | Appearance |
+
+		/// <summary>
+		/// Gets or sets the background color for the TimeLine control.
+		/// </summary>
+		[Description( "The background color for the TimeLine control." )]
+		public new Color BackColor
+		{
+			get
+			{
+				return base.BackColor;
+			}
+			set
+			{
+				base.BackColor = value;
+			}
+		}
+
+		public override Cursor Cursor
+		{
+			get
+			{
+				// While adb is set and acy is not Move, SizeWE is returned without a hit test.
+				// Otherwise the getter hit-tests the item under the cursor on every read.
+				if ( adb && acy != ItemDragType.Move )
+				{
+					return Cursors.SizeWE;
+				}
+				else if ( yk != AllowItemDrag.None )
+				{
+					Point pt = PointToClient( Cursor.Position );
+					TimeLineItem item = this.GetItemAt( pt.X, pt.Y );
+
+					if ( item != null )
+					{
+						Rectangle bounds = item.a();
+						// Items narrower than 10 pixels are widened to 10 on the right. With
+						// 5-pixel edge zones on both sides, every point of a 10-pixel item falls
+						// in a resize zone, so such items show SizeWE rather than SizeAll when
+						// resizing is allowed.
+						if ( bounds.Width < 10 )
+						{
+							bounds.Width = 10;
+						}
+
+						if ( bounds.Contains( pt.X, pt.Y ) && ( yk & AllowItemDrag.Resize ) != 0 )
+						{
+							if ( pt.X >= bounds.Right - 5 )
+							{
+								return Cursors.SizeWE;
+							}
+							else if ( pt.X <= bounds.X + 5 )
+							{
+								return Cursors.SizeWE;
+							}
+						}
+						// SizeAll shows anywhere on the item outside the edge zones, or anywhere
+						// at all when resizing is not allowed.
+						if ( ( yk & AllowItemDrag.Move ) != 0 )
+						{
+							return Cursors.SizeAll;
+						}
+					}
+				}
+				return base.Cursor;
+			}
+			set
+			{
+				base.Cursor = value;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the mode used to expand the groups.
+		/// </summary>
+		[Category( "Groups & Filter" )]
+		[DefaultValue( GroupMode.Expanded )]
+		[Description( "Determines whether groups are collapsed or expanded." )]
+		public GroupMode GroupMode
+		{
+			get
+			{
+				return adr;
+			}
+			set
+			{
+				if ( !Enum.IsDefined( typeof( GroupMode ), value ) )
+				{
+					throw new InvalidEnumArgumentException();
+				}
+
+				// Empty passes IsDefined and is stored as Expanded. M() runs only on an actual
+				// change.
+				if ( value == GroupMode.Empty )
+				{
+					value = GroupMode.Expanded;
+				}
+
+				if ( adr != value )
+				{
+					adr = value;
+					M();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the how the backgroun image of the TimeLine is drawn.
+		/// </summary>
+		[Description( "Specifies how the background image of the TimeLine is drawn" )]
+		[Category( "Appearance" )]
+		[DefaultValue( BackgroundImageDrawMode.Stretch )]
+		public BackgroundImageDrawMode BackgroundImageDrawMode
+		{
+			get
+			{
+				return ads;
+			}
+			set
+			{
+				if ( !Enum.IsDefined( typeof( BackgroundImageDrawMode ), value ) )
+				{
+					throw new InvalidEnumArgumentException();
+				}
+
+				// Empty passes IsDefined, so it is rejected separately with
+				// InvalidOperationException.
+				if ( value == BackgroundImageDrawMode.Empty )
+				{
+					throw new InvalidOperationException( "?31,24,30,25,27,30,37;ߜݛۓی렊ꌛݡ륞녟렌몑箾뭛絖ꝍ렋렝뗞ퟩাힾߜػ黼翼齣ꚞ牣꿸柀簆ʐԖاத᳦⅞Ƞৼࡴᝄ萨ࡘᶚנػ㴼鸾ڒྨ쁘䖟፴ප敮ン䦲뜗響֥ࠩ⺟蚼ܝ蔦酤܊Ƥ⭨곓ቫɶ߉鯧⣩৔넊Փਚԓ㚽䵧䉒灢ⓐ▀ቖ䒂톹ﳅ䵁୵Ш쬦窌겄䵾ꦔ썎霃梜蔥䡴횘勽溳畒貑ਣ⹣༅聘厔࢛﬿ࡪ攅湸쯵ᄘݹ掳㌃ᴈގ଄Ֆߕߋɹ퓝Տ◽劈泞㲠뾃雡瘶෋翧䙔璵騬셛ใ෯峱਩붿侸쟐쵫쩵歹廪˂Ꭵ茰凳沷牣얳关ť峤ᅣᾰ蓹Ĝ폴՛ёࢨ⹺㛿폣氛舞࢚႑䴣℡骂Ԗޔᅴꩄ輇攀뾋ŝ뀖ぷƦ벳嘉玧痃䵧ⴂ梓苴몷磵拼⠞勺얤㕳摣ੵ튃ꓡ鲖끍啭ɑꌕ㡔攄◽ᥝ血絉絽㪾孷➜쀞⹹ֳ窪敁聍跱ਹ쁓燳洛ⰼ圐滄㪪籬᱉׾o๚鋞篭栠爽븨鋣ໞ䐆煻褲弝ΦѾ滴赽䆅皠꼾殿ጞ歶꿖絚欐⻂㮚훰Ή뜯枃ꢍ蓃몊藞麘籂ほ꬞蛠랅騛畛ging by simple or scaled" );
+				}
+
+				if ( value != ads )
+				{
+					ads = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Determines if the TimeLine's property should be serialized at design-time.
+		/// </summary>
+		/// <returns>True if the property should be serialized, false otherwise.</returns>
+		public bool ShouldSerializeWorkStartTime()
+		{
+			// The 8:00 default must match ResetWorkStartTime. WorkStartTime and WorkEndTime are
+			// never checked against each other.
+			return !adt.Equals( new TimeSpan( 8, 0, 0 ) );
+		}
+
+		/// <summary>
+		/// Force the TimeLine's WorkStartTime property to be reset to it's default value.
+		/// </summary>
+		public void ResetWorkStartTime()
+		{
+			this.WorkStartTime = new TimeSpan( 8, 0, 0 );
+		}
+
+		/// <summary>
+		/// Gets or sets the start time of the day for the working hours.
+		/// </summary>
+		[Description( "Indicates the start time of the day for the working hours." )]
+		[Localizable( true )]
+		[Category( "Working Time" )]
+		public TimeSpan WorkStartTime
+		{
+			get
+			{
+				return adt;
+			}
+			set
+			{
+				if ( adt != value )
+				{
+					adt = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Determines if the TimeLine's property should be serialized at design-time.
+		/// </summary>
+		/// <returns>True if the property should be serialized, false otherwise.</returns>
+		public bool ShouldSerializeWorkEndTime()
+		{
+			// The 17:00 default must match ResetWorkEndTime.
+			return !adu.Equals( new TimeSpan( 17, 0, 0 ) );
+		}
+
+		/// <summary>
+		/// Force the TimeLine's WorkEndTime property to be reset to it's default value.
+		/// </summary>
+		public void ResetWorkEndTime()
+		{
+			this.WorkEndTime = new TimeSpan( 17, 0, 0 );
+		}
+
+		/// <summary>
+		/// Gets or sets the end time of the day for the working hours.
+		/// </summary>
+		[Category( "Working Time" )]
+		[Localizable( true )]
+		[Description( "Indicates the end time of the day for the working hours." )]
+		public TimeSpan WorkEndTime
+		{
+			get
+			{
+				return adu;
+			}
+			set
+			{
+				if ( adu != value )
+				{
+					adu = value;
+					base.Invalidate();
+				}
+			}
+		} 
+
+		/// <summary>
+		/// Gets or sets the days of the work week.
+		/// </summary>
+		[Editor( typeof( FlagsEnumEditor ), typeof( System.Drawing.Design.UITypeEditor ) )]
+		[DefaultValue( DayOfWeek.Monday | DayOfWeek.Tuesday | DayOfWeek.Wednesday | DayOfWeek.Thursday | DayOfWeek.Friday )]
+		[Description( "Indicates the working days of the week" )]
+		[TypeConverter( typeof( FlagsEnumConverter ) )]
+		[Category( "Working Time" )]
+		[Localizable( true )]
+		public DayOfWeek WorkWeek
+		{
+			get
+			{
+				return adv;
+			}
+			set
+			{
+				if ( adv != value )
+				{
+					// Empty is rejected with ArgumentException, but the check runs only when value
+					// differs from adv. The default combines Monday to Friday as flags.
+					if ( value == DayOfWeek.Empty )
+					{
+						throw new ArgumentException();
+					}
+
+					adv = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the selected TimeLine's items.
+		/// </summary>
+		[Category( "Appearance" )]
+		[Description( "The TimeLineFormatStyle object used to draw the selected items in the TimeLine." )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		public TimeLineFormatStyle SelectedFormatStyle
+		{
+			get
+			{
+				return adw;
+			}
+		}
+
+		/// <summary>
+		/// Force the TimeLine's ShouldSerializeSelectedFormatStyle property to determine if should be serialized.
+		/// The property will be serialized if any of it's subproperties should be serialized.
+		/// </summary>
+		/// <returns>A boolean value indicating if the property value should be serialized.</returns>
+		public bool ShouldSerializeSelectedFormatStyle()
+		{
+			return adw.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the TimeLine's SelectedFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetSelectedFormatStyle()
+		{
+			// Reset and repaint happen only when the style reports settings that differ from its
+			// defaults.
+			if ( adw.ShouldSerialize() )
+			{
+				adw.Reset();
+				base.Invalidate();
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets a value indicating how the selection will be displayed when the control loses focus.
+		/// </summary>
+		[DefaultValue( Janus.Windows.TimeLine.HideSelection.HighlightInactive )]
+		[Category( "Appearance" )]
+		[Description( "Indicates the way the selected item in the control is highlighted when the control loses focus" )]
+		public HideSelection HideSelection
+		{
+			get
+			{
+				return adx;
+			}
+			set
+			{
+				if ( adx != value )
+				{
+					adx = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settins used to draw the selected items when the TimeLine control doesn't have focus.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Category( "Appearance" )]
+		[Description( "The TimeLineFormatStyle object used to draw the selected items in the TimeLine when the control does not have the focus." )]
+		public TimeLineFormatStyle SelectedInactiveFormatStyle
+		{
+			get
+			{
+				return ady;
+			}
+		}
+
+		/// <summary>
+		/// Force the TimeLine's ShouldSerializeSelectedInactiveFormatStyle property to determine if should be serialized.
+		/// The property will be serialized if any of it's subproperties should be serialized.
+		/// </summary>
+		/// <returns>A boolean value indicating if the property value should be serialized.</returns>
+		public bool ShouldSerializeSelectedInactiveFormatStyle()
+		{
+			return ady.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the TimeLine's SelectedInactiveFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetSelectedInactiveFormatStyle()
+		{
+			if ( ady.ShouldSerialize() )
+			{
+				ady.Reset();
+				base.Invalidate();
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settins used to draw the selected TimeLine's items.
+		/// </summary>
+		[Category( "Appearance" )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Description( "The TimeLineFormatStyle object used to draw the items objects in the TimeLine control." )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		public TimeLineFormatStyle ItemsFormatStyle
+		{
+			get
+			{
+				return adz;
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the TimeLine background.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Category( "Appearance" )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Description( "The TimeLineFormatStyle object used to draw the background of the TimeLine control." )]
+		public TimeLineFormatStyle BackgroundFormatStyle
+		{
+			get
+			{
+				return aea;
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the working time of the TimeLine control.
+		/// </summary>
+		[Category( "Working Time" )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Description( "The TimeLineFormatStyle object used to draw the background of the working time in the TimeLine control." )]
+		public TimeLineFormatStyle WorkingTimeFormatStyle
+		{
+			get
+			{
+				return aeb;
+			}
+		}
+
+		/// <summary>
+		/// Shares a value that indicates whether the TimeLine's control default properties have
+		/// changed and should be persisted.
+		/// </summary>
+		/// <returns>True if any of the subproperties has changed, false otherwise.</returns>
+		public bool ShouldSerializeItemsFormatStyle()
+		{
+			return this.adz.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the TimeLine control's ItemFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetItemsFormatStyle()
+		{
+			if ( this.adz.ShouldSerialize() )
+			{
+				this.adz.Reset();
+				base.Invalidate();
+			}
+		}
+
+		#endregion
+
+		#region | Timescale |
+		
+		/// <summary>
+		/// Gets the timescale representing the top tier of the TimeLine control.
+		/// </summary>
+		[Description( "The TimeScale object containing the properties for the top tier in the TimeLine control." )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Category( "TimeLine Items" )]
+		public Timescale TopTier
+		{
+			get
+			{
+				return aec;
+			}
+		}
+
+		/// <summary>
+		/// Gets the timescale representing the middle tier of the TimeLine control.
+		/// </summary>
+		[Category("Timescale")]
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+		[Description("The TimeScale object containing the properties for the middle tier in the TimeLine control.")]
+		public Timescale MiddleTier
+		{
+			get
+			{
+				return aed;
+			}
+		}
+
+		/// <summary>
+		/// Gets the timescale representing the bottom tier of the TimeLine control.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Category( "Timescale" )]
+		[Description( "The TimeScale object containing the properties for the bottom tier in the TimeLine control." )]
+		public Timescale BottomTier
+		{
+			get
+			{
+				return aee;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the value that indicates how many timescale tiers will be displayed on the TimeLine.
+		/// </summary>
+		[DefaultValue( TimescaleTiers.TwoTiers )]
+		[Description( "Determines how many timescale tiers will be displayed in the TimeLine control." )]
+		[Category( "Timescale" )]
+		public TimescaleTiers TimescaleTiers
+		{
+			get
+			{
+				return aef;
+			}
+			set
+			{
+				if ( aef != value )
+				{
+					// a(value) decides which tier counts are accepted. A rejected value throws
+					// ArgumentException and aef keeps its value. P() runs only after aef is
+					// updated.
+					if ( a( value ) )
+					{
+						aef = value;
+						P(); 
+					}
+					else
+					{
+						throw new ArgumentException( "\x01\x1a\x0e\x00\x05\x02\x00\x05\x02\x19\x0e\x0b\x05\x02\x19\x0e" +
+							"\x02\x08\x00\x0b\x05\x19\x0e\x0c\x05\x02\x11\x00\x05\x19\x0e\x02\x05\x02\x19\x0e\x02\x08\x00" +
+							"\x0b\x05\x02\x19\x0e\x00\x0c\x05\x05\x19\x0e\x0c\x00\x11\x17\x02\x19\x0e\x11\x00\x06\x00\x11" +
+							"\x05\x02\x0e\x17\x05\x02\x19\x0e\x02\x08\x00\x0b\x05\x0c\x0e\x02\x0e\x08\x19\x02\x17\x11\x05" +
+							"\x02\x0e\x11\x06\x02\x06" );
+					}
+				}
+			}
+		}
+
+		#endregion
+
+		#region | Themed Areas Format Style |
+
+		/// <summary>
+		/// Gets the format setting used to draw the bottom tier scale of the TimeLine.
+		/// </summary>
+		[Category( "Appearance" )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Description( "The TimeLineFormatStyle object used to draw the bottom tier scale of the TimeLine control." )]
+		public TimeLineFormatStyle LowerScaleTierFormatStyle
+		{
+			get
+			{
+				return aeg;
+			}
+		}
+
+		/// <summary>
+		/// Gets the format setting used to draw the upper scale tiers of the TimeLine.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Description( "The TimeLineFormatStyle object used to draw the top and middle tiers tier scale of the TimeLine control." )]
+		[Category( "Appearance" )]
+		public TimeLineFormatStyle UpperScaleTiersFormatStyle
+		{
+			get
+			{
+				return aeh;
+			}
+		}
+
+		/// <summary>
+		/// Indicates whether the LowerScaleTierFormatStyle property should be persisted.
+		/// </summary>
+		/// <returns>True if the property should be persisted, false otherwise.</returns>
+		public bool ShouldSerializeLowerScaleTierFormatStyle()
+		{
+			return aeg.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the LowerScaleTierFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetLowerScaleTierFormatStyle()
+		{
+			if ( aeg.ShouldSerialize() )
+			{
+				aeg.Reset();
+			}
+		}
+
+		/// <summary>
+		/// Indicates whether the UpperScaleTierFormatStyle property should be persisted.
+		/// </summary>
+		/// <returns>True if the property should be persisted, false otherwise.</returns>
+		public bool ShouldSerializeUpperScaleTiersFormatStyle()
+		{
+			return aeh.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the UpperScaleTierFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetUpperScaleTiersFormatStyle()
+		{
+			if ( aeh.ShouldSerialize() )
+			{
+				aeh.Reset();
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the items duration bar.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Description( "The TimeLineFormatStyle object that will be applied to the duration bar of the items." )]
+		[Category( "Appearance" )]
+		public TimeLineFormatStyle ItemsBarFormatStyle
+		{
+			get
+			{
+				return aei;
+			}
+		}
+
+		/// <summary>
+		/// Indicates whether the ItemsBarFormatStyle property should be persisted.
+		/// </summary>
+		/// <returns>True if the property should be persisted, false otherwise.</returns>
+		public bool ShouldSerializeItemsBarFormatStyle()
+		{
+			return aei.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the ItemsBarFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetItemsBarFormatStyle()
+		{
+			if ( aei.ShouldSerialize() )
+			{
+				aei.Reset();
+				base.Invalidate();
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the row headers.
+		/// </summary>
+		[Description( "The TimeLineFormatStyle object used to draw the row headers." )]
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[TypeConverter( typeof( System.ComponentModel.ExpandableObjectConverter ) )]
+		[Category( "Appearance" )]
+		public TimeLineFormatStyle RowHeadersFormatStyle
+		{
+			get
+			{
+				return aej;
+			}
+		}
+
+		/// <summary>
+		/// Gets the format settings used to draw the groups rows.
+		/// </summary>
+		[DesignerSerializationVisibility( DesignerSerializationVisibility.Content )]
+		[Category( "Appearance" )]
+		[Description( "Format setting used to draw group header rows." )]
+		public TimeLineFormatStyle GroupRowsFormatStyle
+		{
+			get
+			{
+				return aek;
+			}
+		}
+
+		/// <summary>
+		/// Indicates whether the GroupRowsFormatStyle property should be persisted.
+		/// </summary>
+		/// <returns>True if the property should be persisted, false otherwise.</returns>
+		public bool ShouldSerializeGroupRowsFormatStyle() {
+			return aek.ShouldSerialize();
+		}
+
+		/// <summary>
+		/// Force the GroupRowsFormatStyle property to reset to it's default value.
+		/// </summary>
+		public void ResetGroupRowsFormatStyle()
+		{
+			if ( this.ShouldSerializeGroupRowsFormatStyle() )
+			{
+				this.aek.Reset();
+				base.Invalidate();
+			}
+		}
+
+		#endregion
+
+		#region Other Appearance Methods
+
+		/// <summary>
+		/// Gets or sets the distance, in pixels, to indent group levels.
+		/// </summary>
+		[DefaultValue( 20 )]
+		[Description( "The distance, in pixels, to indent group levels." )]
+		[Category( "Groups & Filter" )]
+		public int GroupIndent
+		{
+			get
+			{
+				return ael;
+			}
+			set
+			{
+				if ( ael != value )
+				{
+					// Values under 14 throw ArgumentOutOfRangeException. ael also sets the
+					// row-header hit range in OnDoubleClick.
+					if ( value < 14 )
+					{
+						throw new ArgumentOutOfRangeException( "\x0b\x05\x16\x0e\x13\x02\x05\x17\x0e\x13\x00\x16\x00\x0b\x19\x02\x0e\x13\x00\x16" +
+							"\x00\x17\x00\x02\x13\x00\x11\x0e\x02\x16\x05\x0e\x16\x00\x11\x0c\x02\x14\x00\x17\x0e\x19\x15\x02\x16\x05\x0e\x16\x00\x11\x0c\x02\x17\x0e" + "\x02\x19\x15\x02\x14\x05\x09\x06" );
+					}
+					ael = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		internal bool b( ThemedArea area )
+		{
+			// Any bit shared between area and ThemedAreas counts, but only while acm is set.
+			if ( acm && ( ThemedAreas & area ) != 0 )
+			{
+				return true;
+			}
+
+			return false;
+		}
+
+		/// <summary>
+		/// Gets or sets the appearance of the headers in the TimeLine control.
+		/// </summary>
+		[DefaultValue( Appearance.Light3D )]
+		[Category( "Appearance" )]
+		[Description( "Determines the appearance of the headers in the TimeLine" )]
+		public Appearance HeaderAppearance
+		{
+			get
+			{
+				return aem;
+			}
+			set
+			{
+				// IsDefined catches undefined numbers cast to Appearance. Assigning the current
+				// value skips the repaint.
+				if ( !Enum.IsDefined( typeof( Appearance ), value ) )
+				{
+					throw new InvalidEnumArgumentException();
+				}
+
+				if ( aem != value )
+				{
+					aem = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the value that indicates how the TimeLineItem objects will be displayed.
+		/// </summary>
+		[Category( "TimeLine Items" )]
+		[DefaultValue( ItemsLineStyle.None )]
+		[Description( "Specifies the border style for the TimeLineItem objects." )]
+		public ItemsLineStyle ItemsLineStyle
+		{
+			get
+			{
+				return aen;
+			}
+			set
+			{
+				if ( !Enum.IsDefined( typeof( ItemsLineStyle ), value ) )
+				{
+					throw new InvalidEnumArgumentException();
+				}
+
+				if ( aen != value )
+				{
+					aen = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		#endregion
+	}
+}

@@ -1,0 +1,1106 @@
+using System.ComponentModel;
+using System.Drawing;
+using Janus.Windows.TimeLine.Internal;
+using System.Drawing.Drawing2D;
+using System.Windows.Forms;
+using System;
+using Janus.Windows.Common.Layouts;
+using System.Globalization;
+namespace Janus.Windows.TimeLine
+{
+	#region TimeLine
+	
+	/// <summary>
+	/// Represents a control that allows its users to view scheduling activity over a period of time.
+	/// The component offers extensive appearance, formatting and data-binding capabilities.
+	/// </summary>
+	public partial class TimeLine : Janus.Windows.TimeLine.ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+	{		
+		#region Internal methods
+		/// <summary>
+		/// Draws one group row. group.Index sets the indent depth: each level moves the row right
+		/// by ael pixels. With ael = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
+		/// sits at x + 45.
+		/// </summary>
+		internal void a(Graphics graphics, Rectangle rectangle, int number, JNSQ jnsq, StringFormat stringFormat, JNSQ jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
+		{
+			JNSR collection = jnsq.a().b();
+			int num = group.Index;
+			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
+			
+			int num2 = rectangle.Left + this.ael * num;
+			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
+			Rectangle rect3 = new Rectangle(num2 + (this.ael - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
+			jnsq.a(rect2);
+			jnsq.c(rect3);
+			TimeLineFormatStyle formatStyle2 = formatStyle;
+			// Style precedence is base, then group, then row, and the selection style last, so
+			// later styles override earlier ones.
+			if (!group.FormatStyle.c())
+			{
+				formatStyle2 = formatStyle2.aqz(group.FormatStyle);
+			}
+			if (!timeLineGroupRow.FormatStyle.c())
+			{
+				formatStyle2 = formatStyle2.aqz(timeLineGroupRow.FormatStyle);
+			}
+			// Taken before the selection styles are merged, so the expand glyph is drawn without
+			// selection colours.
+			TimeLineFormatStyle timeLineFormatStyle = formatStyle2;
+			if (jnsq.a())
+			{
+				// The selection style applies when the control has focus or HideSelection is
+				// Highlight. An unfocused control uses ady only with HighlightInactive and
+				// otherwise shows no highlight.
+				if (!base.ContainsFocus && this.adx != HideSelection.Highlight)
+				{
+					if (this.adx == HideSelection.HighlightInactive)
+					{
+						formatStyle2 = formatStyle2.aqz(this.ady);
+					}
+				}
+				else
+				{
+					formatStyle2 = formatStyle2.aqz(this.adw);
+				}
+			}
+			Rectangle rectangle2 = new Rectangle(num2 + this.ael + 5, rect2.Top, rect2.Width - num2 + 1, this.RowHeight);
+			Rectangle rectangle3 = rectangle2;
+			Pen pen = null;
+			if (isGroupSelected)
+			{
+				pen = this.acp.a(visualStyle);
+			}
+			else if (!formatStyle2.BackColorGradient.IsEmpty)
+			{
+				pen = new Pen(ControlPaint.Dark(formatStyle2.BackColorGradient, 0f));
+			}
+			else
+			{
+				pen = new Pen(ControlPaint.Dark(formatStyle2.BackColor, 0f));
+			}
+			// Nested rows paint the indent strip to their left. The brush rectangle spans the full
+			// row width so gradients line up with the row itself.
+			if (num > 0)
+			{
+				Rectangle rectangle4 = new Rectangle(rectangle.Left, rect2.Top, num2, this.RowHeight);
+				if (!isGroupSelected)
+				{
+					Rectangle rectangle5 = rectangle4;
+					rectangle5.Width = rectangle.Width;
+					JNSP timescaleCollection = jnsq.a().a().a();
+					TimeLineFormatStyle timeLineFormatStyle2 = formatStyle;
+					if (!timescaleCollection.FormatStyle.c())
+					{
+						timeLineFormatStyle2 = timeLineFormatStyle2.aqz(timescaleCollection.FormatStyle);
+					}
+					Brush brush = timeLineFormatStyle2.a(rectangle5);
+					if (brush != null)
+					{
+						graphics.FillRectangle(brush, rectangle4);
+					}
+					if (timeLineFormatStyle2.BackgroundImage != null)
+					{
+						this.a(graphics, rectangle5, timeLineFormatStyle2.BackgroundImage, timeLineFormatStyle2.BackgroundImageDrawMode, rectangle4);
+					}
+					timeLineFormatStyle2.aqy();
+				}
+				else
+				{
+					Rectangle rectangle6 = rectangle4;
+					rectangle6.Width = rectangle.Width;
+					graphics.FillRectangle(this.acp.a(rectangle6, visualStyle), rectangle4);
+				}
+				// Separators go between ancestor indent columns only: none at the left edge (i =
+				// 0), and the row's own left border is drawn at 133.
+				for (int i = num - 1; i > 0; i--)
+				{
+					int num3 = rectangle.Left + i * this.ael;
+					graphics.DrawLine(pen, num3, number, num3, number + this.RowHeight - 1);
+				}
+			}
+			if (isGroupSelected && !jnsq.a())
+			{
+				graphics.FillRectangle(this.acp.a(rect2, visualStyle), rect2);
+			}
+			else
+			{
+				Brush brush = formatStyle2.a(rect2);
+				if (brush != null)
+				{
+					graphics.FillRectangle(brush, rect2);
+				}
+				if (formatStyle2.BackgroundImage != null)
+				{
+					this.a(graphics, rect2, formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, colClipRectangle);
+				}
+			}
+			// The top border is drawn only when jnsq2 is passed; the bottom border is always
+			// drawn.
+			if (jnsq2 != null)
+			{
+				graphics.DrawLine(pen, rect2.Left, rect2.Top, rect2.Right, rect2.Top);
+			}
+			graphics.DrawLine(pen, rect2.Left, rect2.Bottom - 1, rect2.Right, rect2.Bottom - 1);
+			if (num > 0)
+			{
+				graphics.DrawLine(pen, rect2.Left, rect2.Top, rect2.Left, rect2.Bottom - 1);
+			}
+			// A negative width stops here, after background and borders but before image, caption
+			// and glyph.
+			if (rect2.Width < 0)
+			{
+				return;
+			}
+			Image image = this.b(timeLineGroupRow);
+			if (image != null)
+			{
+				Size size = image.Size;
+				graphics.DrawImage(image, rectangle3.X, rectangle3.Y + (rectangle3.Height - size.Height) / 2, size.Width, size.Height);
+				// The caption moves right by the image width plus a 2 px gap.
+				rectangle2.X += size.Width + 2;
+			}
+			Font font = formatStyle2.ara(this.Font);
+			Brush brush2 = formatStyle2.a(this.ForeColor);
+			string text = timeLineGroupRow.GroupCaption;
+			text = text.Replace("&&", "&");
+			if (text.Length > 0 && brush2 != null)
+			{
+				graphics.DrawString(text, formatStyle2.ara(this.Font), brush2, rectangle2, stringFormat);
+			}
+			// The glyph needs a fore colour, so the control's ForeColor fills in when the style
+			// has none.
+			if (timeLineFormatStyle.ForeColor.IsEmpty)
+			{
+				timeLineFormatStyle.ForeColor = this.ForeColor;
+			}
+			this.a(graphics, rect3, this.aem, timeLineFormatStyle, visualStyle, jnsq.c(), false, isGroupSelected, jnsq.b());
+			formatStyle2.aqy();
+			timeLineFormatStyle.aqy();
+		}
+		[
+		Description("Specifies which rule is used to determine the first calendar week of the year."),
+		Category("Timescale"),
+		DefaultValue(CalendarWeekRule.FirstDay)
+		]
+		public CalendarWeekRule WeekRule
+		{
+			get
+			{
+				return this.aez;
+			}
+			set
+			{
+				if (this.aez != value)
+				{
+					this.aez = value;
+					base.Invalidate();
+				}
+			}
+		}
+		[
+		Description("The first day of the week displayed in the DropDownCalendar."),
+		DefaultValue(DayOfWeek.Sunday),
+		Category("Working Time")
+		]
+		public DayOfWeek FirstDayOfWeek
+		{
+			get
+			{
+				return this.afa;
+			}
+			set
+			{
+				if (this.afa != value)
+				{
+					this.afa = value;
+				}
+			}
+		}
+		/// <summary>
+		/// Numbers System.DayOfWeek 1 to 7 with Sunday as 1, matching b so the two can be
+		/// subtracted.
+		/// </summary>
+		private int a(System.DayOfWeek A0)
+		{
+			System.DayOfWeek dayOfWeek = A0;
+			switch (dayOfWeek)
+			{
+			case System.DayOfWeek.Monday:
+				{
+					return 2;
+				}
+			case System.DayOfWeek.Tuesday:
+				{
+					return 3;
+				}
+			case System.DayOfWeek.Wednesday:
+				{
+					return 4;
+				}
+			case System.DayOfWeek.Thursday:
+				{
+					return 5;
+				}
+			case System.DayOfWeek.Friday:
+				{
+					return 6;
+				}
+			case System.DayOfWeek.Saturday:
+				{
+					return 7;
+				}
+			default:
+				{
+					return 1;
+				}
+			}
+		}
+		/// <summary>
+		/// Any value outside the seven days falls back to the current culture's first day of week.
+		/// </summary>
+		private System.DayOfWeek a(DayOfWeek A0)
+		{
+			DayOfWeek dayOfWeek = A0;
+			switch (dayOfWeek)
+			{
+			case DayOfWeek.Monday:
+				{
+					return System.DayOfWeek.Monday;
+				}
+			case DayOfWeek.Tuesday:
+				{
+					return System.DayOfWeek.Tuesday;
+				}
+			case DayOfWeek.Wednesday:
+				{
+					return System.DayOfWeek.Wednesday;
+				}
+			case DayOfWeek.Thursday:
+				{
+					return System.DayOfWeek.Thursday;
+				}
+			case DayOfWeek.Friday:
+				{
+					return System.DayOfWeek.Friday;
+				}
+			case DayOfWeek.Saturday:
+				{
+					return System.DayOfWeek.Saturday;
+				}
+			case DayOfWeek.Sunday:
+				{
+					return System.DayOfWeek.Sunday;
+				}
+			default:
+				{
+					return System.Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek;
+				}
+			}
+		}
+		/// <summary>
+		/// Sunday and any undefined value both give 1.
+		/// </summary>
+		private int b(DayOfWeek A0)
+		{
+			DayOfWeek dayOfWeek = A0;
+			switch (dayOfWeek)
+			{
+			case DayOfWeek.Sunday:
+				{
+					break;
+				}
+			case DayOfWeek.Monday:
+				{
+					return 2;
+				}
+			case DayOfWeek.Tuesday:
+				{
+					return 3;
+				}
+			case DayOfWeek.Wednesday:
+				{
+					return 4;
+				}
+			case DayOfWeek.Thursday:
+				{
+					return 5;
+				}
+			case DayOfWeek.Friday:
+				{
+					return 6;
+				}
+			case DayOfWeek.Saturday:
+				{
+					return 7;
+				}
+			default:
+				{
+					break;
+				}
+			}
+			return 1;
+		}
+		/// <summary>
+		/// Returns the date, at midnight, of the most recent week start (per FirstDayOfWeek) on or
+		/// before A0. With Sunday as 1, a Wednesday (4) and a Monday week start (2) go back 2 days;
+		/// a Sunday (1) with a Monday start goes back 7 - (2 - 1) = 6 days, to the previous Monday.
+		/// </summary>
+		private System.DateTime c(System.DateTime A0)
+		{
+			int num = this.a(A0.DayOfWeek);
+			int num2 = this.b(this.afa);
+			int num3 = 7;
+			if (num > num2)
+			{
+				num3 = num - num2;
+			}
+			else if (num == num2)
+			{
+				num3 = 0;
+			}
+			else
+			{
+				num3 = 7 - (num2 - num);
+			}
+			return A0.Subtract(new System.TimeSpan(num3, 0, 0, 0)).Date;
+		}
+
+		internal void a(System.Drawing.Graphics graphics, Timescale timescale, System.DateTime dateTime, System.Drawing.Rectangle rectangle, System.Drawing.StringFormat format, TimeLineFormatStyle formatStyle, bool showWeeks, bool drawNewTimes, float colWidth)
+		{
+			RectangleF empty;
+			float num = (float) rectangle.Left;
+			float num2 = 0.0f;
+			System.DateTime startTime = dateTime;
+			System.DateTime baseTime = this.a(dateTime, timescale.Interval, timescale.Count);
+			System.Drawing.Rectangle zero = System.Drawing.Rectangle.Empty;
+			System.DateTime time = baseTime;
+			string s = this.a(timescale);
+			Brush brush = formatStyle.a(this.ForeColor);
+			// Seconds covered by one column of width colWidth; this converts time to pixels. Hour,
+			// Count 2, 3600 s per column and colWidth 50 give a 100 px label cell.
+			int colDurationSeconds = this.b(dateTime, false);
+			float incrementColWidth = 0.0f;
+			do
+			{
+				// Week numbers stay possible only for Day, Week and Month; the other intervals
+				// switch showWeeks off for this call.
+				switch (timescale.Interval)
+				{
+				case TimeLineInterval.Second:
+				{
+					time = baseTime.AddSeconds((double) (1 * timescale.Count));
+					incrementColWidth = ((float)timescale.Count / (float)colDurationSeconds) * colWidth;
+					showWeeks = false;
+					break;
+				}
+				case TimeLineInterval.Minute:
+				{
+					time = baseTime.AddMinutes((double) (1 * timescale.Count));
+					incrementColWidth = ((float)(60 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					showWeeks = false;
+					break;
+				}
+				case TimeLineInterval.Hour:
+				{
+					time = baseTime.AddHours((double) (1 * timescale.Count));
+					incrementColWidth = ((float)(3600 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					showWeeks = false;
+					break;
+				}
+				case TimeLineInterval.Day:
+				{
+					time = baseTime.AddDays((double) (1 * timescale.Count));
+					incrementColWidth = ((float)(86400 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					break;
+				}
+				case TimeLineInterval.Week:
+				{
+					time = baseTime.AddDays((double) (7 * timescale.Count));
+					incrementColWidth = ((float)(604800 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					break;
+				}
+				case TimeLineInterval.Month:
+				{
+					time = baseTime.AddMonths(1 * timescale.Count);
+					// The label-fit estimate treats a month as 30 days (2592000 s) and a year as
+					// 365 days (31536000 s). The cell edge at 400 uses the real elapsed time
+					// instead.
+					incrementColWidth = ((float)(2592000 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					break;
+				}
+				case TimeLineInterval.Year:
+				{
+					time = baseTime.AddYears(1 * timescale.Count);
+					incrementColWidth = ((float)(31536000 * timescale.Count) / (float)colDurationSeconds) * colWidth;
+					showWeeks = false;
+					break;
+				}
+				}
+				// The first cell is measured from dateTime rather than the aligned baseTime, so it
+				// can be shorter than a full interval.
+				float num4 = (float) time.Subtract(startTime).TotalSeconds;
+				num2 = num + (((float) num4) / colDurationSeconds ) * colWidth;
+				string text = "";
+				if (showWeeks)
+				{
+					System.Globalization.DateTimeFormatInfo currentInfo = System.Globalization.DateTimeFormatInfo.CurrentInfo;
+					System.DayOfWeek dayOfWeek = JNSAG.a(this.FirstDayOfWeek);
+					int weekOfYear = currentInfo.Calendar.GetWeekOfYear(startTime, this.WeekRule, dayOfWeek);
+					text = this.afg + ' ' + weekOfYear + " - ";
+				}
+				// A CustomFormat that DateTime.ToString rejects would throw here; the raw format
+				// string is shown instead.
+				try
+				{
+					text = text + baseTime.ToString(s, System.Windows.Forms.Application.CurrentCulture);
+				}
+				catch (Exception)
+				{
+					text = text + s;
+				}
+				float width = graphics.MeasureString(text, timescale.Font, 0, format).Width + 1f;
+				// A label wider than its cell is clipped to the cell and gets no marker. Otherwise
+				// it is moved left when needed so it ends aco pixels before the next boundary.
+				if (width > incrementColWidth)
+				{
+					empty = new RectangleF(num, (float) rectangle.Top, num2 - num, (float) rectangle.Height);
+					zero = System.Drawing.Rectangle.Empty;
+				}
+				else
+				{
+					if (width >= ((num2 - this.aco) - num))
+					{
+						num = (num2 - width) - this.aco;
+					}
+					empty = new RectangleF(num, (float) rectangle.Top, width, (float) rectangle.Height);
+					// The marker square is half the tier height plus 2, placed right after the
+					// label near the bottom edge.
+					int num7 = (rectangle.Height / 2) + 2;
+					zero = new System.Drawing.Rectangle((int) empty.Right, (rectangle.Bottom - (num7 / 2)) - 4, num7, num7);
+				}
+				if (brush != null)
+				{
+					graphics.DrawString(text, timescale.Font, brush, empty, format);
+				}
+				num = num2;
+				startTime = time;
+				baseTime = time;
+				if (drawNewTimes && this.yl)
+				{
+					hs.a(graphics, zero, formatStyle.arb(this.ForeColor));
+				}
+			}
+			while (num < rectangle.Right);
+		}
+
+		[
+		Category("Appearance"),
+		Description("Indicates whether lines lines between intervals and rows are drawn."),
+		DefaultValue(GridLines.None)
+		]
+		public GridLines GridLines
+		{
+			get
+			{
+				return this.afb;
+			}
+			set
+			{
+				if (this.afb != value)
+				{
+					this.afb = value;
+					base.Invalidate();
+				}
+			}
+		}
+		[
+		Category("Appearance"),
+		Description("Determines how grid lines are drawn."),
+		DefaultValue(GridLineStyle.SmallDots)
+		]
+		public GridLineStyle GridLineStyle
+		{
+			get
+			{
+				return this.afc;
+			}
+			set
+			{
+				// Values not defined in GridLineStyle throw before the field changes.
+				if (!Enum.IsDefined(typeof(GridLineStyle), (object) value))
+				{
+                    throw new InvalidEnumArgumentException();
+				}
+				if (this.afc != value)
+				{
+					this.afc = value;
+					base.Invalidate();
+				}
+			}
+		}
+		[
+		Category("Appearance"),
+		Description("The color used to draw grid lines.")
+		]
+		public Color GridLineColor
+		{
+			get
+			{
+				return this.afd;
+			}
+			set
+			{
+				// Only fully opaque colours (alpha 255) are accepted; any other alpha throws.
+				if (value.A != 0xff)
+				{
+					throw new System.ArgumentException();
+				}
+				if (!this.afd.Equals(value))
+				{
+					this.afd = value;
+					base.Invalidate();
+				}
+			}
+		}
+
+		public void ResetGridLineColor()
+		{
+			this.GridLineColor = System.Drawing.SystemColors.ControlDark;
+		}
+
+		/// <summary>
+		/// Serialized only when the colour differs from ControlDark, the value ResetGridLineColor
+		/// restores.
+		/// </summary>
+		public bool ShouldSerializeGridLineColor()
+		{
+			Color dark = System.Drawing.SystemColors.ControlDark;
+			return !this.afd.Equals(dark);
+		}
+
+
+		[
+		Description("The text used before the year in the upper header when the Interval property is set to Year."),
+		Category("Timescale"),
+		DefaultValue("Year"),
+		Localizable(true)
+		]
+		public string YearText
+		{
+			get
+			{
+				return this.afe;
+			}
+			set
+			{
+				if (this.afe != value)
+				{
+					this.afe = value;
+					base.Invalidate();
+				}
+			}
+		}
+		[
+		Description("Indicates whether week numbers should be displayed in the upper header."),
+		DefaultValue(false)
+		]
+		public bool ShowWeekNumbers
+		{
+			get
+			{
+				return this.aff;
+			}
+			set
+			{
+				if (this.aff != value)
+				{
+					this.aff = value;
+					this.P();
+				}
+			}
+		}
+		[
+		Description("The text used before the week number in the upper header when the ShowWeekNumbers property is set to true."),
+		Localizable(true),
+		DefaultValue("Week")
+		]
+		public string WeekText
+		{
+			get
+			{
+				return this.afg;
+			}
+			set
+			{
+				if (this.afg != value)
+				{
+					this.afg = value;
+					base.Invalidate();
+				}
+			}
+		}
+		/// <summary>
+		/// Computes the selected range's rectangle. X is the selection start's offset from acc,
+		/// scaled by yh and shifted by the client left edge. Width counts whole years or months as
+		/// yh each and adds the day fraction. For example, 10 to 20 March with yh = 60 adds (20 -
+		/// 10 + 1) / 31 * 60, about 21.3 px.
+		/// </summary>
+		private RectangleF a(Rectangle r)
+		{
+			double num = ((this.a(this.abt, this.adp.Start) - this.acc) * this.yh) + this.ClientRectangle.Left;
+			double num2 = 0.0;
+			if (this.BottomTier.Interval == TimeLineInterval.Year)
+			{
+				num2 = (this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * (float) this.yh;
+				if (this.SelectedRange.End.DayOfYear != this.SelectedRange.Start.DayOfYear)
+				{
+					num2 += (((float) ((this.SelectedRange.End.DayOfYear - this.SelectedRange.Start.DayOfYear) + 1)) / (float) DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(SelectedRange.End.Year)) * (float) this.yh;				
+				}
+			}
+			else if (this.BottomTier.Interval == TimeLineInterval.Month)
+			{
+				num2 = ((this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * 12) * (float) this.yh;
+				num2 += (this.SelectedRange.End.Month - this.SelectedRange.Start.Month) * (float) this.yh;
+				// When the start and end fall on the same day of the month, only whole months
+				// count, with no day fraction.
+				if (this.SelectedRange.End.Day != this.SelectedRange.Start.Day)
+				{
+					num2 += (((this.SelectedRange.End.Day - this.SelectedRange.Start.Day) + 1) / (float) System.DateTime.DaysInMonth(this.SelectedRange.End.Year, this.SelectedRange.End.Month)) * (float) this.yh;
+				}
+			}
+			else
+			{
+				num2 = this.af() / this.acl * this.yh;
+			}
+			return new RectangleF((float) num, (float) r.Y, (float) num2, (float) r.Height);
+		}
+
+		/// <summary>
+		/// Paints one upper tier: background, then the selection, then labels, then the bottom
+		/// separator, so each layer sits on top of the one before.
+		/// </summary>
+		internal void a(Graphics graphics, Timescale timescale, DateTime startDateTime, Rectangle clipRectangle, Rectangle bounds, ThemedArea area, bool drawStartOfTiers, bool drawNewTimes)
+		{
+			StringFormat f = new StringFormat();
+			f.FormatFlags |= StringFormatFlags.NoWrap;
+			f.LineAlignment = StringAlignment.Center;
+			f.Alignment = StringAlignment.Near;
+			f.FormatFlags |= StringFormatFlags.FitBlackBox;
+			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
+			bool flag = this.b(area);
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(aeh, F(), D(), E());
+			formatStyle = formatStyle.aqz(timescale.FormatStyle);
+			Brush ab = null;
+			if (flag)
+			{
+				// In themed mode only the overlap of bounds and clip is filled, and nothing is
+				// drawn when they do not overlap.
+				Rectangle rectangle = Rectangle.Intersect(bounds, System.Drawing.Rectangle.Ceiling(clipRectangle));
+				if ((rectangle.Width == 0) || (rectangle.Height == 0))
+				{
+					return;
+				}
+				// The theme painter is built once from the embedded tier bitmaps with magenta as
+				// the transparent colour, then reused by later calls.
+				if (this.acp == null)
+				{
+					Bitmap image = new Bitmap(typeof(TimeLine), "upTier.bmp");
+					Bitmap bitmap2 = new Bitmap(typeof(TimeLine), "lowTier.bmp");
+					if (image != null)
+					{
+						image.MakeTransparent(Color.Magenta);
+					}
+					if (bitmap2 != null)
+					{
+						bitmap2.MakeTransparent(Color.Magenta);
+					}
+					this.acp = new JNSU(image, bitmap2, SystemColors.ControlText);
+				}
+				if (this.a(area) == VisualStyle.Office2003)
+				{
+					ab = new LinearGradientBrush(clipRectangle, this.acp.m, this.acp.n, 90f);
+				}
+				else
+				{
+					ab = new LinearGradientBrush(clipRectangle, JNSAG.a(this.acp.kz, this.acp.kx, 0.75f), JNSAG.a(acp.kx, acp.ky, .95f), 90f);
+				}
+				graphics.FillRectangle(ab, rectangle);
+				ab.Dispose();
+				ab = null;
+			}
+			else
+			{
+				ab = formatStyle.a(System.Drawing.Rectangle.Ceiling(clipRectangle));
+				if (ab != null)
+				{
+					graphics.FillRectangle(ab, clipRectangle);
+				}
+				if (formatStyle.BackgroundImage != null)
+				{
+					this.a(graphics, System.Drawing.Rectangle.Ceiling(clipRectangle), formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, bounds);
+				}
+			}
+			// A selection start of DateTime.MinValue means nothing is selected, so no highlight is
+			// drawn.
+			if (this.adp.Start != DateTime.MinValue)
+			{
+				if (timescale.b())
+				{
+					TimeLineFormatStyle formatStyle2 = null;
+					if (!base.ContainsFocus && this.adx != HideSelection.Highlight)
+					{
+						if (this.adx == HideSelection.HighlightInactive)
+						{
+							formatStyle2 = formatStyle.aqz(this.ady);
+						}
+					}
+					else
+					{
+						formatStyle2 = formatStyle.aqz(this.adw);
+					}
+					RectangleF a = this.a(clipRectangle);
+					if (formatStyle2 != null)
+					{
+						ab = formatStyle2.a(Rectangle.Ceiling(a));
+					}
+					if (ab != null)
+					{
+						graphics.FillRectangle(ab, a);
+					}
+					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
+					{
+						this.a(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, bounds);
+					}
+					if (formatStyle2 != null)
+					{
+						formatStyle2.aqy();
+					}
+				}
+			}
+			this.a(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.yh);
+			Pen pen = null;
+			if (flag)
+			{
+				VisualStyle style = this.a(area);
+				pen = this.acp.a(style);
+			}
+			else
+			{
+				pen = new Pen(SystemColors.ControlDark);
+			}
+			graphics.DrawLine(pen, timescale.a().Left, timescale.a().Bottom, timescale.a().Right - 1, timescale.a().Bottom);
+			pen.Dispose();
+			pen = null;
+			f.Dispose();
+			f = null;
+			formatStyle.aqy();
+		}
+
+		/// <summary>
+		/// Paints the lower tier; a zero-sized rectangle draws nothing.
+		/// </summary>
+		internal void a(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, Rectangle clipRectangle, bool drawNewTimes)
+		{
+			if ((rectangle.Height == 0) || (rectangle.Width == 0))
+			{
+				return;
+			}
+			Brush br = null;
+			bool flag = this.b(ThemedArea.LowerTierScale);
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(aeg, F(), D(), E());
+			formatStyle = formatStyle.aqz(this.BottomTier.FormatStyle);
+			TimeLineFormatStyle formatStyle2 = null;
+			VisualStyle style = this.a(ThemedArea.LowerTierScale);
+			if (flag)
+			{
+				if (style == VisualStyle.Office2003)
+				{
+					br = new SolidBrush(SystemColors.Window);
+				}
+				else
+				{
+					br = new LinearGradientBrush(rectangle, JNSAG.a(SystemColors.Window, acp.kx, .1f), SystemColors.Window, 90f);
+				}
+			}
+			else
+			{
+				br = formatStyle.a(rectangle);
+			}
+			if (br != null)
+			{
+				graphics.FillRectangle(br, rectangle);
+			}
+			if (formatStyle.BackgroundImage != null)
+			{
+				this.a(graphics, rectangle, formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, clipRectangle);
+			}
+			if (this.adp.Start != DateTime.MinValue)
+			{
+				if (drawNewTimes)
+				{
+					if (!base.ContainsFocus && this.adx != (HideSelection.Highlight))
+					{
+						if (this.adx == (HideSelection.HighlightInactive))
+						{
+							formatStyle2 = formatStyle.aqz(this.ady);
+						}
+					}
+					else
+					{
+						formatStyle2 = formatStyle.aqz(this.adw);
+					}
+					RectangleF a = this.a(rectangle);
+					if (formatStyle2 != null)
+					{
+						br = formatStyle2.a(Rectangle.Ceiling(a));
+					}
+					if (br != null)
+					{
+						graphics.FillRectangle(br, a);
+					}
+					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
+					{
+						this.a(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, clipRectangle);
+					}
+					if (formatStyle2 != null)
+					{
+						formatStyle2.aqy();
+					}
+				}
+			}
+			// Labels and ticks come after the fills so they are not covered.
+			this.a(graphics, startDateTime, rectangle, colWidth, intervalSeconds, flag, formatStyle);
+			if (flag)
+			{
+				// Themed mode adds a light line along the top edge.
+				graphics.DrawLine(SystemPens.ControlLightLight, rectangle.Left, rectangle.Top, rectangle.Right - 1, rectangle.Top);
+			}
+			formatStyle.aqy();
+		}
+		/// <summary>
+		/// Specifies the size of the time slot in the TimeScale.
+		/// </summary>
+		[
+		DefaultValue(100),
+		Description("Specifies the size (in percentage) of the time slot in the TimeScale. Valid values: 25-1000 (%)"),
+		Category("Timescale")
+		]
+		public int IntervalSize
+		{
+			get
+			{
+				return this.afh;
+			}
+			set
+			{
+				if (this.afh != value)
+				{
+					// Accepts 25 to 1000 inclusive; an out-of-range value throws and leaves the
+					// old size in place. Setting the same value returns early, before any layout
+					// is recomputed.
+					if (value < 25 | value > 1000)
+					{
+						throw new ArgumentOutOfRangeException("IntervalSize can only be a value between 25 and 1000.");
+					}
+					this.afh = value;
+					this.a((Graphics)null);
+					this.K();
+					this.Q();
+				}
+			}
+		}
+		/// <summary>
+		/// CustomFormat, when not empty, overrides the built-in format for every interval.
+		/// </summary>
+		private string a(Timescale A0)
+		{
+			if (A0.CustomFormat.Length > 0)
+			{
+				return A0.CustomFormat;
+			}
+			switch (A0.Interval)
+			{
+			case TimeLineInterval.Second:
+			{
+				if (this.acu == TimeFormat.TwelveHours)
+				{
+					return "hh:mm:ss tt";
+				}
+				return "HH:mm:ss";
+			}
+			case TimeLineInterval.Minute:
+			{
+				if (this.acu == TimeFormat.TwelveHours)
+				{
+					return "hh:mm tt";
+				}
+				return "HH:mm";
+			}
+			case TimeLineInterval.Hour:
+			{
+				if (this.acu == TimeFormat.TwelveHours)
+				{
+					return "h tt";
+				}
+				return "HH tt";
+			}
+			case TimeLineInterval.Day:
+			{
+				return "ddd d";
+			}
+			case TimeLineInterval.Week:
+			{
+				return "d";
+			}
+			case TimeLineInterval.Month:
+			{
+				return "MMMM";
+			}
+			case TimeLineInterval.Year:
+			{
+				// YearText becomes part of the format pattern, so any format letters in it are
+				// expanded like the other specifiers.
+				return this.YearText + " yyyy";
+			}
+			default:
+			{
+				return "";
+			}
+			}
+		}
+		private string ai()
+		{
+			if (this.BottomTier.CustomFormat.Length > 0)
+			{
+				return this.BottomTier.CustomFormat;
+			}
+			switch (this.BottomTier.Interval)
+			{
+			case TimeLineInterval.Second:
+				{
+					return "ss";
+				}
+			case TimeLineInterval.Minute:
+				{
+					return "mm";
+				}
+			case TimeLineInterval.Hour:
+				{
+					if (this.acu == TimeFormat.TwelveHours)
+					{
+						return "h tt";
+					}
+					return "HH tt";
+				}
+			case TimeLineInterval.Day:
+				{
+					return "ddd d";
+				}
+			case TimeLineInterval.Week:
+				{
+					return "d";
+				}
+			case TimeLineInterval.Month:
+				{
+					return "MMMM";
+				}
+			case TimeLineInterval.Year:
+				{
+					return "yyyy";
+				}
+			default:
+				{
+					return "";
+				}
+			}
+		}
+		internal void a(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
+		{
+			Brush brush1 = formatStyle.a(this.ForeColor);
+			StringFormat format1 = new StringFormat();
+			format1.FormatFlags |= StringFormatFlags.NoWrap;
+			format1.LineAlignment = StringAlignment.Far;
+			format1.Alignment = StringAlignment.Near;
+			DateTimeFormatInfo info1 = DateTimeFormatInfo.CurrentInfo;
+			RectangleF ef1 = new RectangleF(colWidth, rectangle.Top + 2, (float) intervalSeconds, rectangle.Height - 10);
+			int num1 = (int) colWidth;
+			System.Drawing.Font font1 = this.BottomTier.Font;
+			int num2 = this.BottomTier.Count;
+			Pen pen = null;
+			VisualStyle style = this.a(ThemedArea.LowerTierScale);
+			if (drawNewTimes)
+			{
+				pen = this.acp.a(style);
+			}
+			else
+			{
+				pen = new Pen(formatStyle.ForeColor);
+			}
+			float y = ef1.Bottom - 1;
+			string text2 = "";
+			TimeLineInterval timeLineInterval = this.BottomTier.Interval;
+			string text3 = this.ai();
+			System.DateTime time = this.a(startDateTime, this.BottomTier.Interval, this.BottomTier.Count);
+			while (num1 < rectangle.Right)
+			{
+				// A bare "d" format shows only the first letter of the abbreviated day name.
+				if (text3 == "d")
+				{
+					text2 = info1.GetAbbreviatedDayName(time.DayOfWeek).Substring(0, 1);
+				}
+				else
+				{
+					try
+					{
+						text2 = time.ToString(text3, info1);
+					}
+					catch (Exception)
+					{
+						text2 = "<" + this.BottomTier.Interval + ">";
+					}
+					// After formatting, every "d" character in the output text is replaced with
+					// the day initial.
+					if (text2.IndexOf("d", 0) >= 0)
+					{
+						string text4 = info1.GetAbbreviatedDayName(time.DayOfWeek).Substring(0, 1);
+						text2 = text2.Replace("d", text4);
+					}
+				}
+				if (this.aff && (this.BottomTier.Interval == TimeLineInterval.Week))
+				{
+					System.DayOfWeek dayOfWeek = JNSAG.a(this.FirstDayOfWeek);
+					int weekOfYear = info1.Calendar.GetWeekOfYear(time, this.WeekRule, dayOfWeek);
+					text2 = this.afg + ' ' + weekOfYear + " - " + text2;
+				}
+				if (brush1 != null)
+				{
+					graphics.DrawString(text2, font1, brush1, ef1, format1);
+				}
+				// Each tick runs from 2 to 8 px below the bottom of the label rectangle.
+				graphics.DrawLine(pen, num1, y + 2, num1, y + 8);
+                // Month and Year advance by calendar units, so ticks follow the real month and
+                // year lengths rather than a fixed number of seconds.
+                if (this.BottomTier.Interval == TimeLineInterval.Month)
+                {
+                    time = time.AddMonths(this.BottomTier.Count);
+                }
+                else if (this.BottomTier.Interval == TimeLineInterval.Year)
+                {
+                    time = time.AddYears(this.BottomTier.Count);
+                }
+                else
+                {
+                    time = time.AddSeconds(this.acl);
+                }
+				// intervalSeconds is added to the x position, so it is the pixel step between
+				// ticks, as is colWidth at 940 for the first x.
+				num1 = num1 + intervalSeconds;
+				ef1.X = num1;
+			}
+			graphics.DrawLine(pen, rectangle.Left, rectangle.Bottom - 1, rectangle.Right - 1, rectangle.Bottom - 1);
+		}
+#endregion
+	}
+	#endregion
+}

@@ -1,0 +1,1359 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+using Janus.Windows.TimeLine.Design;
+using Janus.Windows.TimeLine.Internal;
+
+namespace Janus.Windows.TimeLine
+{
+    public partial class TimeLine : ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl, IJanusFieldOwner, ITextBoxOwner
+    {
+        /// <summary>
+        /// Binds the control to a source and member. When nothing has changed and force is false,
+        /// the current binding stays as it is.
+        /// </summary>
+        private void SetDataBinding(object dataSource, BindingMemberInfo dataMember, bool force)
+        {
+            b(dataSource == null);
+            // While aey is set, the pair is only stored. A later call, such as the one from
+            // OnBindingContextChanged, passes ym and yx back in to bind them.
+            if (aey)
+            {
+                ym = dataSource;
+                yx = dataMember;
+                return;
+            }
+            // With no list manager installed, the binding is rebuilt even when the source and
+            // member are unchanged.
+            if (GetListManager() == null)
+            {
+                force = true;
+            }
+            if (!u())
+            {
+                bool dataSourceChanged = ym != dataSource;
+                bool dataMemberChanged = !yx.Equals(dataMember);
+                if (force || dataSourceChanged || dataMemberChanged)
+                {
+                    // The Disposed handler moves from the old source to the new one, so only the
+                    // current source can clear the binding through DataSource_Disposed.
+                    if (ym is IComponent)
+                    {
+                        ((IComponent)ym).Disposed -= DataSource_Disposed;
+                    }
+                    ym = dataSource;
+                    yx = dataMember;
+                    if (ym is IComponent)
+                    {
+                        ((IComponent)ym).Disposed += DataSource_Disposed;
+                    }
+                    CurrencyManager currencyManager = null;
+                    // A null or DBNull source, or a missing BindingContext, leaves the manager
+                    // null, which unbinds the list. The source and its member must resolve to a
+                    // list, since the cast needs a CurrencyManager.
+                    if (dataSource != null && BindingContext != null && dataSource != Convert.DBNull)
+                    {
+                        currencyManager = (CurrencyManager)BindingContext[dataSource, dataMember.BindingMember];
+                    }
+                    if (yy != currencyManager)
+                    {
+                        yy = currencyManager;
+                    }
+                    if (dataSourceChanged || dataMemberChanged || force)
+                    {
+                        // SetListManager rewires events only for a different manager. With the
+                        // same manager and force set, x() rebuilds without touching the event
+                        // subscriptions.
+                        if (GetListManager() != yy)
+                        {
+                            SetListManager(yy);
+                        }
+                        else if (force)
+                        {
+                            x();
+                        }
+                    }
+                }
+            }
+            else
+            {
+                // If aas is still null after v(), nothing is bound in this branch.
+                if (aas == null)
+                {
+                    force = true;
+                    v();
+                }
+                if (aas != null && BindingContext != null && force)
+                {
+                    SetListManager((CurrencyManager)BindingContext[aas]);
+                }
+            }
+        }
+
+        private void UpdateFormatStyles()
+        {
+            aeh.a(VisualStyle);
+            aeg.a(VisualStyle);
+            aek.a(VisualStyle);
+            aej.a(VisualStyle);
+            adw.a(VisualStyle);
+            if (xy != null)
+            {
+                xy.v();
+            }
+        }
+
+        /// <summary>
+        /// Styles are updated before K() runs.
+        /// </summary>
+        internal override void OnAreaStyleChanged(EventArgs e)
+        {
+            UpdateFormatStyles();
+            K();
+        }
+
+        /// <summary>
+        /// The style is reset only when its visual style differs from the one given.
+        /// </summary>
+        private void ApplyVisualStyle(TimeLineFormatStyle formatStyle, VisualStyle visualStyle)
+        {
+            if (formatStyle.aih != visualStyle)
+            {
+                formatStyle.a(visualStyle);
+            }
+        }
+
+        /// <summary>
+        /// Border is left to the base class and followed by K(). Other areas get their theme from
+        /// a(invalidArea), and areas with no case here are only repainted.
+        /// </summary>
+        internal override void InvalidateAreasStyle(ThemedArea invalidArea)
+        {
+            if (invalidArea == ThemedArea.Border)
+            {
+                base.InvalidateAreasStyle(invalidArea);
+                K();
+                return;
+            }
+            VisualStyle theme = a(invalidArea);
+            switch (invalidArea)
+            {
+                case ThemedArea.LowerTierScale:
+                    ApplyVisualStyle(LowerScaleTierFormatStyle, theme);
+                    break;
+                case ThemedArea.UpperTierScale:
+                    ApplyVisualStyle(UpperScaleTiersFormatStyle, theme);
+                    break;
+                case ThemedArea.DropDownCalendar:
+                    xy.a(theme);
+                    break;
+                case ThemedArea.GroupRows:
+                    ApplyVisualStyle(aek, theme);
+                    break;
+            }
+            // Invalidate(true) repaints child controls as well.
+            Invalidate(true);
+        }
+
+        protected override void OnSystemColorsChanged(EventArgs e)
+        {
+            base.OnSystemColorsChanged(e);
+            UpdateFormatStyles();
+            if (xy != null)
+            {
+                xy.v();
+            }
+        }
+
+        /// <summary>
+        /// Rebinding runs before the base raises the event, so handlers and child controls see the
+        /// manager from the new BindingContext. A new context yields a different CurrencyManager,
+        /// which SetDataBinding then installs.
+        /// </summary>
+        protected override void OnBindingContextChanged(EventArgs e)
+        {
+            SetDataBinding(ym, yx, false);
+            base.OnBindingContextChanged(e);
+        }
+
+        /// <summary>
+        /// Disposing the bound source forces an unbind with a null source.
+        /// </summary>
+        private void DataSource_Disposed(object sender, EventArgs e)
+        {
+            SetDataBinding(null, new BindingMemberInfo(global::b.a("\r\b\x0002\r")), true);
+        }
+
+        /// <summary>
+        /// True only when a list manager exists and one of its item properties matches
+        /// BindingField, compared without regard to case. List-typed properties never match.
+        /// </summary>
+        private bool IsBindingFieldValid(BindingMemberInfo member)
+        {
+            if (yy == null)
+            {
+                return false;
+            }
+            PropertyDescriptorCollection itemProperties = yy.GetItemProperties();
+            int count = itemProperties.Count;
+            bool result = false;
+            for (int i = 0; i < count; i++)
+            {
+                if (!typeof(IList).IsAssignableFrom(itemProperties[i].PropertyType) && string.Compare(itemProperties[i].Name, member.BindingField, ignoreCase: true) == 0)
+                {
+                    result = true;
+                    break;
+                }
+            }
+            return result;
+        }
+
+        protected CurrencyManager CurrencyManager => yy;
+
+        [Localizable(true)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [Browsable(false)]
+        public TimeLineGroupCollection Groups => yz;
+
+        [Category("Groups & Filter")]
+        [DefaultValue(true)]
+        [Description("Specifies whether the last group in the TimeLine can be expanded and collapsed.")]
+        public bool AllowExpandRowHeader
+        {
+            get
+            {
+                return za;
+            }
+            set
+            {
+                if (za != value)
+                {
+                    za = value;
+                    K();
+                }
+            }
+        }
+
+        [DefaultValue(120)]
+        [Category("Groups & Filter")]
+        [Description("Specifies the width of the row headers.")]
+        public int RowHeaderWidth
+        {
+            get
+            {
+                return zb;
+            }
+            set
+            {
+                if (zb != value)
+                {
+                    zb = value;
+                    K();
+                }
+            }
+        }
+
+        [Category("Groups & Filter")]
+        [DefaultValue(GroupMode.Default)]
+        [Description("Determines whether row headers are collapsed or expanded.")]
+        public GroupMode RowHeaderGroupMode
+        {
+            get
+            {
+                return zc;
+            }
+            set
+            {
+                if (zc != value)
+                {
+                    zc = value;
+                    M();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Default takes its value from adr; any other mode is returned as set.
+        /// </summary>
+        internal GroupMode GetRowHeaderGroupMode()
+        {
+            if (zc == GroupMode.Default)
+            {
+                return adr;
+            }
+            return zc;
+        }
+
+        [Category("Groups & Filter")]
+        [DefaultValue(false)]
+        [Description("Specifies whether the last group of the TimeLine should be displayed as a row header or as a group row.")]
+        public bool ShowLastGroupAsRowHeader
+        {
+            get
+            {
+                return zd;
+            }
+            set
+            {
+                if (zd != value)
+                {
+                    zd = value;
+                    K();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Writes an item's values, and the layout's field values, back into its list row at ajl.
+        /// When the row supports IEditableObject, BeginEdit and EndEdit wrap the writes so they
+        /// commit together.
+        /// </summary>
+        internal void UpdateItemFromLayout(TimeLineItem item, JanusLayoutReader reader)
+        {
+            object dataItem = ze.List[item.ajl];
+            if (dataItem is IEditableObject)
+            {
+                ((IEditableObject)dataItem).BeginEdit();
+            }
+            a(dataItem, z(), item.StartTime, item.ajl);
+            a(dataItem, A(), item.EndTime, item.ajl);
+            a(dataItem, B(), item.Text, item.ajl);
+            // fieldIndex counts every field in abi order, including fields with no stored value,
+            // so each field keeps its numbered name. A null value leaves that field unchanged. For
+            // example, if only fields 0 and 2 have stored values, those two are written and field
+            // 1 keeps its value.
+            int fieldIndex = 0;
+            foreach (TimeLineField field in abi)
+            {
+                object propertyValue = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + fieldIndex, field.Type, null);
+                if (propertyValue != null)
+                {
+                    a(dataItem, field.DataMember, propertyValue, item.ajl);
+                }
+                fieldIndex++;
+            }
+            if (dataItem is IEditableObject)
+            {
+                ((IEditableObject)dataItem).EndEdit();
+            }
+            // Without a filter the item is always added to abd; with one, it is added only if it
+            // passes.
+            if (FilterConditionApplied != null)
+            {
+                if (FilterConditionApplied.b(item))
+                {
+                    abd.c(item);
+                }
+            }
+            else
+            {
+                abd.c(item);
+            }
+        }
+
+        /// <summary>
+        /// Must see the same ze as the matching WireListEvents call. An IBindingList is unhooked
+        /// from ListChanged, and any other list from CurrencyManager.ItemChanged.
+        /// </summary>
+        private void UnwireListEvents()
+        {
+            if (ze != null)
+            {
+                if (typeof(IBindingList).IsAssignableFrom(ze.List.GetType()))
+                {
+                    aah = (IBindingList)ze.List;
+                    aah.ListChanged -= List_ListChanged;
+                }
+                else
+                {
+                    ze.ItemChanged -= CurrencyManager_ItemChanged;
+                }
+            }
+        }
+
+        private void WireListEvents()
+        {
+            if (ze != null)
+            {
+                if (typeof(IBindingList).IsAssignableFrom(ze.List.GetType()))
+                {
+                    aah = (IBindingList)ze.List;
+                    aah.ListChanged += List_ListChanged;
+                }
+                else
+                {
+                    ze.ItemChanged += CurrencyManager_ItemChanged;
+                }
+            }
+        }
+
+        internal CurrencyManager GetListManager()
+        {
+            return ze;
+        }
+
+        /// <summary>
+        /// Order matters here. Events are unwired from the old manager before ze changes, because
+        /// UnwireListEvents picks the event by the type of ze.List. Events are wired only after x()
+        /// runs, so list changes raised during it are not handled.
+        /// </summary>
+        internal void SetListManager(CurrencyManager listManager)
+        {
+            if (ze != listManager)
+            {
+                UnwireListEvents();
+                ze = listManager;
+                x();
+                WireListEvents();
+            }
+        }
+
+        internal void RaiseSelectedItemsChanged()
+        {
+            OnSelectedItemsChanged(EventArgs.Empty);
+        }
+
+        /// <summary>
+        /// Each event keeps its handlers in base.Events under its own key. The matching On method
+        /// does nothing when no handler is attached.
+        /// </summary>
+        [Description("Event fired when the SelectedItems collection of the TimeLine is changed.")]
+        public event EventHandler SelectedItemsChanged
+        {
+            add
+            {
+                base.Events.AddHandler(zf, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zf, value);
+            }
+        }
+
+        protected virtual void OnSelectedItemsChanged(EventArgs e)
+        {
+            if (base.Events[zf] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Event raised when a TimeLineItem in the TimeLine control is clicked in the edit area.")]
+        public event ItemCancelEventHandler EditingItem
+        {
+            add
+            {
+                base.Events.AddHandler(zg, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zg, value);
+            }
+        }
+
+        protected virtual void OnEditingItem(ItemCancelEventArgs e)
+        {
+            if (base.Events[zg] is ItemCancelEventHandler itemCancelEventHandler)
+            {
+                itemCancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired each time a TimeLineGroupRow is loaded for display")]
+        public event FormattingGroupRowEventHandler FormattingGroupRow
+        {
+            add
+            {
+                base.Events.AddHandler(zh, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zh, value);
+            }
+        }
+
+        protected virtual void OnFormattingGroupRow(FormattingGroupRowEventArgs e)
+        {
+            if (base.Events[zh] is FormattingGroupRowEventHandler formattingGroupRowEventHandler)
+            {
+                formattingGroupRowEventHandler(this, e);
+            }
+        }
+
+        public event EventHandler FilterApplied
+        {
+            add
+            {
+                base.Events.AddHandler(zi, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zi, value);
+            }
+        }
+
+        protected virtual void OnFilterApplied(EventArgs e)
+        {
+            if (base.Events[zi] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a row in the data source is read resulting in the creation of a new TimeLineItem.")]
+        public event ItemEventHandler ItemRead
+        {
+            add
+            {
+                base.Events.AddHandler(zj, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zj, value);
+            }
+        }
+
+        protected virtual void OnItemRead(ItemEventArgs e)
+        {
+            if (base.Events[zj] is ItemEventHandler itemEventHandler)
+            {
+                itemEventHandler(this, e);
+            }
+        }
+
+        [Description("Occurs before the items in the control are filtered.")]
+        public event CancelEventHandler ApplyingFilter
+        {
+            add
+            {
+                base.Events.AddHandler(zk, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zk, value);
+            }
+        }
+
+        protected virtual void OnApplyingFilter(CancelEventArgs e)
+        {
+            if (base.Events[zk] is CancelEventHandler cancelEventHandler)
+            {
+                cancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when when the Text of the item is being changed by the user.")]
+        public event ValidatingItemTextEventHandler ValidatingItemText
+        {
+            add
+            {
+                base.Events.AddHandler(zl, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zl, value);
+            }
+        }
+
+        protected virtual void OnValidatingItemText(ValidatingItemTextEventArgs e)
+        {
+            if (base.Events[zl] is ValidatingItemTextEventHandler validatingItemTextEventHandler)
+            {
+                validatingItemTextEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a TimeLineItem was dropped")]
+        public event ItemEventHandler ItemDropped
+        {
+            add
+            {
+                base.Events.AddHandler(zm, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zm, value);
+            }
+        }
+
+        protected virtual void OnItemDropped(ItemEventArgs e)
+        {
+            if (base.Events[zm] is ItemEventHandler itemEventHandler)
+            {
+                itemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when the item is about to be dropped.")]
+        public event DroppingItemEventHandler DroppingItem
+        {
+            add
+            {
+                base.Events.AddHandler(zn, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zn, value);
+            }
+        }
+
+        protected virtual void OnDroppingItem(DroppingItemEventArgs e)
+        {
+            if (base.Events[zn] is DroppingItemEventHandler droppingItemEventHandler)
+            {
+                droppingItemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when an item is dragged in the TimeLine control.")]
+        public event ItemDragEventHandler ItemDrag
+        {
+            add
+            {
+                base.Events.AddHandler(zo, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zo, value);
+            }
+        }
+
+        protected virtual void OnItemDrag(ItemDragEventArgs e)
+        {
+            if (base.Events[zo] is ItemDragEventHandler itemDragEventHandler)
+            {
+                itemDragEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when an item is been dragged in the TimeLine control.")]
+        public event DraggingItemEventHandler DraggingItem
+        {
+            add
+            {
+                base.Events.AddHandler(zp, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zp, value);
+            }
+        }
+
+        protected virtual void OnDraggingItem(DraggingItemEventArgs e)
+        {
+            if (base.Events[zp] is DraggingItemEventHandler draggingItemEventHandler)
+            {
+                draggingItemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when the Schedule control is about to add a new item")]
+        public event GetNewObjectEventHandler GetNewObject
+        {
+            add
+            {
+                base.Events.AddHandler(zq, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zq, value);
+            }
+        }
+
+        protected virtual void OnGetNewObject(GetNewObjectEventArgs e)
+        {
+            if (base.Events[zq] is GetNewObjectEventHandler getNewObjectEventHandler)
+            {
+                getNewObjectEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a TimeLineItem is about to be added to the Items collection")]
+        public event ItemCancelEventHandler AddingItem
+        {
+            add
+            {
+                base.Events.AddHandler(zr, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zr, value);
+            }
+        }
+
+        /// <summary>
+        /// While yt is set, AddingItem is not raised and the add is always allowed. Otherwise a
+        /// handler may cancel it.
+        /// </summary>
+        internal bool CanAddItem(TimeLineItem item)
+        {
+            if (yt)
+            {
+                return true;
+            }
+            ItemCancelEventArgs itemCancelEventArgs = new ItemCancelEventArgs(item);
+            OnAddingItem(itemCancelEventArgs);
+            return !itemCancelEventArgs.Cancel;
+        }
+
+        protected virtual void OnAddingItem(ItemCancelEventArgs e)
+        {
+            if (base.Events[zr] is ItemCancelEventHandler itemCancelEventHandler)
+            {
+                itemCancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when one of the TimeLineItem objects in the Items collection is changing in one its properties")]
+        public event ItemChangeCancelEventHandler ItemChanging
+        {
+            add
+            {
+                base.Events.AddHandler(zs, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zs, value);
+            }
+        }
+
+        /// <summary>
+        /// Suppressed while yt is set, as are ItemChanged, ItemAdded and ItemRemoved.
+        /// </summary>
+        internal void RaiseItemChanging(ItemChangeCancelEventArgs e)
+        {
+            if (!yt)
+            {
+                OnItemChanging(e);
+            }
+        }
+
+        protected virtual void OnItemChanging(ItemChangeCancelEventArgs e)
+        {
+            if (base.Events[zs] is ItemChangeCancelEventHandler itemChangeCancelEventHandler)
+            {
+                itemChangeCancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when one of the TimeLineItem objects in the Items collection has changed in one its properties")]
+        public event ItemChangeEventHandler ItemChanged
+        {
+            add
+            {
+                base.Events.AddHandler(zt, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zt, value);
+            }
+        }
+
+        internal void RaiseItemChanged(TimeLineItem item, ItemChange change)
+        {
+            if (!yt)
+            {
+                ItemChangeEventArgs e = new ItemChangeEventArgs(item, change);
+                OnItemChanged(e);
+            }
+        }
+
+        protected virtual void OnItemChanged(ItemChangeEventArgs e)
+        {
+            if (base.Events[zt] is ItemChangeEventHandler itemChangeEventHandler)
+            {
+                itemChangeEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a TimeLineItem was added to the Items collection")]
+        public event ItemEventHandler ItemAdded
+        {
+            add
+            {
+                base.Events.AddHandler(zu, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zu, value);
+            }
+        }
+
+        protected virtual void OnItemAdded(ItemEventArgs e)
+        {
+            if (base.Events[zu] is ItemEventHandler itemEventHandler)
+            {
+                itemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a TimeLineItem was removed from the Items collection")]
+        public event ItemEventHandler ItemRemoved
+        {
+            add
+            {
+                base.Events.AddHandler(zv, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zv, value);
+            }
+        }
+
+        internal void RaiseItemRemoved(TimeLineItem item)
+        {
+            if (!yt)
+            {
+                ItemEventArgs e = new ItemEventArgs(item);
+                OnItemRemoved(e);
+            }
+        }
+
+        internal void RaiseItemAdded(TimeLineItem item)
+        {
+            if (!yt)
+            {
+                ItemEventArgs e = new ItemEventArgs(item);
+                OnItemAdded(e);
+            }
+        }
+
+        protected virtual void OnItemRemoved(ItemEventArgs e)
+        {
+            if (base.Events[zv] is ItemEventHandler itemEventHandler)
+            {
+                itemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when a TimeLineItem is about to be removed from the Items collection.")]
+        public event ItemCancelEventHandler RemovingItem
+        {
+            add
+            {
+                base.Events.AddHandler(zw, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zw, value);
+            }
+        }
+
+        /// <summary>
+        /// While yt is set, RemovingItem is not raised and the removal is always allowed.
+        /// </summary>
+        internal bool CanRemoveItem(TimeLineItem item)
+        {
+            if (yt)
+            {
+                return true;
+            }
+            ItemCancelEventArgs itemCancelEventArgs = new ItemCancelEventArgs(item);
+            OnRemovingItem(itemCancelEventArgs);
+            return !itemCancelEventArgs.Cancel;
+        }
+
+        protected virtual void OnRemovingItem(ItemCancelEventArgs e)
+        {
+            if (base.Events[zw] is ItemCancelEventHandler itemCancelEventHandler)
+            {
+                itemCancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Occurs after a layout is loaded.")]
+        public event EventHandler LayoutLoad
+        {
+            add
+            {
+                base.Events.AddHandler(zx, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zx, value);
+            }
+        }
+
+        protected virtual void OnLayoutLoad(EventArgs e)
+        {
+            if (base.Events[zx] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Occurs after the CurrentLayout property has changed.")]
+        public event EventHandler CurrentLayoutChanged
+        {
+            add
+            {
+                base.Events.AddHandler(zy, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zy, value);
+            }
+        }
+
+        protected virtual void OnCurrentLayoutChanged(EventArgs e)
+        {
+            if (base.Events[zy] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when LastDate property of the TimeLine changes.")]
+        public event EventHandler LastDateChanged
+        {
+            add
+            {
+                base.Events.AddHandler(zz, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(zz, value);
+            }
+        }
+
+        protected virtual void OnLastDateChanged(EventArgs e)
+        {
+            if (base.Events[zz] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when FirstDate property of the TimeLine changes.")]
+        public event EventHandler FirstDateChanged
+        {
+            add
+            {
+                base.Events.AddHandler(aaa, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(aaa, value);
+            }
+        }
+
+        protected virtual void OnFirstDateChanged(EventArgs e)
+        {
+            if (base.Events[aaa] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        [Description("Occurs before the CurrentLayout property changes")]
+        public event CancelEventHandler CurrentLayoutChanging
+        {
+            add
+            {
+                base.Events.AddHandler(aab, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(aab, value);
+            }
+        }
+
+        protected virtual void OnCurrentLayoutChanging(CancelEventArgs e)
+        {
+            if (base.Events[aab] is CancelEventHandler cancelEventHandler)
+            {
+                cancelEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired when the edit operation of a TimeLineItem in the TimeLine is ended")]
+        public event ItemEventHandler ItemEdited
+        {
+            add
+            {
+                base.Events.AddHandler(aac, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(aac, value);
+            }
+        }
+
+        protected virtual void OnItemEdited(ItemEventArgs e)
+        {
+            if (base.Events[aac] is ItemEventHandler itemEventHandler)
+            {
+                itemEventHandler(this, e);
+            }
+        }
+
+        [Description("Event fired after the items collection is loaded using the LoadItems methos.")]
+        public event EventHandler ItemsLoaded
+        {
+            add
+            {
+                base.Events.AddHandler(aad, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(aad, value);
+            }
+        }
+
+        protected virtual void OnItemsLoaded(EventArgs e)
+        {
+            if (base.Events[aad] is EventHandler eventHandler)
+            {
+                eventHandler(this, e);
+            }
+        }
+
+        private void RemoveItemFromDataSource(TimeLineItem item)
+        {
+            if (ze != null)
+            {
+                // While aag is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
+                // The row is removed here instead, looked up by the list index held in ajl.
+                aag = false;
+                ze.RemoveAt(item.ajl);
+                if (aaq != null)
+                {
+                    JNSX row = aaq.b(item.ajl);
+                    if (row != null)
+                    {
+                        aaq.b(row);
+                        row.apx();
+                        aai.apv();
+                    }
+                }
+                ze.EndCurrentEdit();
+            }
+            // Restored even when no list manager is set, so deletions made in the list are handled
+            // again.
+            aag = true;
+        }
+
+        private void AddItemToDataSource(TimeLineItem item)
+        {
+            if (ze != null)
+            {
+                // While aaf is false, List_ListChanged ignores the ItemAdded raised by AddNew or
+                // list.Add, so the add does not produce a second TimeLineItem. The row, if any, is
+                // added below instead.
+                aaf = false;
+                object newObject = null;
+                bool isCustomObject = false;
+                // GetNewObject is raised only while aar is false. When no handler supplies an
+                // object, the currency manager creates one with AddNew, and that object becomes
+                // Current.
+                if (!aar)
+                {
+                    GetNewObjectEventArgs getNewObjectEventArgs = new GetNewObjectEventArgs();
+                    OnGetNewObject(getNewObjectEventArgs);
+                    newObject = getNewObjectEventArgs.NewObject;
+                }
+                if (newObject == null)
+                {
+                    try
+                    {
+                        ze.AddNew();
+                        newObject = ze.Current;
+                    }
+                    catch (Exception ex)
+                    {
+                        throw ex;
+                    }
+                }
+                else
+                {
+                    isCustomObject = true;
+                }
+                DateTime startTime = item.StartTime;
+                DateTime endTime = item.EndTime;
+                a(newObject, z(), startTime, ze.Position);
+                a(newObject, A(), endTime, ze.Position);
+                a(newObject, B(), item.Text, ze.Position);
+                ze.EndCurrentEdit();
+                // A supplied object is added to the list with the list events unwired and binding
+                // suspended, so neither ListChanged nor ItemChanged is handled for it.
+                if (isCustomObject)
+                {
+                    IList list = ze.List;
+                    UnwireListEvents();
+                    ze.SuspendBinding();
+                    list.Add(newObject);
+                    ze.ResumeBinding();
+                    WireListEvents();
+                }
+                // The row is shown only when no filter is applied or the item passes it.
+                if (FilterConditionApplied == null || FilterConditionApplied.b(item))
+                {
+                    AddItemRow(item);
+                }
+            }
+            // Restored even when no list manager is set.
+            aaf = true;
+        }
+
+        /// <summary>
+        /// Looks the row up by ajm, not ajl. aae stays false meanwhile, so list ItemChanged events
+        /// and Refetch are ignored until this ends.
+        /// </summary>
+        private void RefreshItemRow(TimeLineItem item)
+        {
+            if (ze != null)
+            {
+                aae = false;
+                if (aaq != null)
+                {
+                    JNSX row = aaq.a(item.ajm);
+                    if (row != null && (!row.apw() || yz.Count <= 0))
+                    {
+                        row.apx();
+                        row.a(aai);
+                        if (yz.Count <= 0)
+                        {
+                            aai.a().c(row);
+                        }
+                        else
+                        {
+                            aai.a().d(row);
+                        }
+                    }
+                }
+            }
+            aae = true;
+        }
+
+        /// <summary>
+        /// Refreshes the row at a list index, then tests the filter again. An item that now fails
+        /// is dropped from abd; one that now passes and is missing is added to abd with a new row.
+        /// Without a filter, abd is not touched.
+        /// </summary>
+        private void RefreshRow(int index)
+        {
+            if (aaq == null)
+            {
+                return;
+            }
+            JNSX row = aaq.a(index);
+            // A row is refreshed when apw() is false or when there are no groups. Without groups
+            // it goes back through c, and with groups through d, as in AddItemRow.
+            if (row != null && (!row.apw() || yz.Count <= 0))
+            {
+                row.apx();
+                row.a(aai);
+                if (yz.Count <= 0)
+                {
+                    aai.a().c(row);
+                }
+                else
+                {
+                    aai.a().d(row);
+                }
+            }
+            if (FilterConditionApplied != null)
+            {
+                TimeLineItem timeLineItem = abe.ark(index);
+                if (timeLineItem != null)
+                {
+                    if (!FilterConditionApplied.b(timeLineItem))
+                    {
+                        if (abd.Contains(timeLineItem))
+                        {
+                            abd.d(timeLineItem);
+                            Q();
+                            K();
+                        }
+                    }
+                    else if (!abd.Contains(timeLineItem))
+                    {
+                        abd.c(timeLineItem);
+                        AddItemRow(timeLineItem);
+                        K();
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Does nothing for a null item or while aae is false.
+        /// </summary>
+        public void Refetch(TimeLineItem item)
+        {
+            if (item != null && aae)
+            {
+                RefreshRow(item.ajm);
+                K();
+            }
+        }
+
+        private void CurrencyManager_ItemChanged(object sender, ItemChangedEventArgs e)
+        {
+            HandleListItemChanged(e.Index);
+        }
+
+        /// <summary>
+        /// An index of -1 from CurrencyManager.ItemChanged stands for a change to the whole list.
+        /// Both item collections are cleared and then rebuilt by x().
+        /// </summary>
+        private void HandleListItemChanged(int index)
+        {
+            if (index != -1)
+            {
+                // Ignored while aae is false, as it is during RefreshItemRow.
+                if (aae)
+                {
+                    RefreshRow(index);
+                    K();
+                }
+            }
+            else
+            {
+                abd.a();
+                abe.a();
+                x();
+            }
+        }
+
+        /// <summary>
+        /// Needs aai; without it no row is created. With groups, the row is also registered in aaq.
+        /// </summary>
+        private void AddItemRow(TimeLineItem item)
+        {
+            if (aai != null)
+            {
+                JNSX row = new JNSX(aai, RowType.Record, item, false);
+                if (yz.Count > 0)
+                {
+                    aaq.a(row);
+                    aai.a().d(row);
+                }
+                else
+                {
+                    aai.a().c(row);
+                }
+                aai.apv();
+            }
+        }
+
+        /// <summary>
+        /// Keeps the items in step with an IBindingList. Three flags screen out changes the control
+        /// makes itself: aaf is cleared while AddItemToDataSource adds, aae while RefreshItemRow
+        /// runs, and aag while RemoveItemFromDataSource deletes. Other change types, such as schema
+        /// changes, are ignored.
+        /// </summary>
+        private void List_ListChanged(object sender, ListChangedEventArgs e)
+        {
+            switch (e.ListChangedType)
+            {
+                default:
+                    return;
+                case ListChangedType.ItemAdded:
+                case ListChangedType.ItemMoved:
+                    // An ItemMoved whose OldIndex is below zero is handled like an ItemAdded at
+                    // NewIndex.
+                    if (e.ListChangedType == ListChangedType.ItemMoved && e.OldIndex >= 0)
+                    {
+                        abe.a(e.OldIndex, e.NewIndex);
+                        aai.apv();
+                        K();
+                        break;
+                    }
+                    if (aaf)
+                    {
+                        object value = ze.List[e.NewIndex];
+                        // A DataRowView still pending from AddNew is not turned into an item.
+                        if (value is DataRowView && ((DataRowView)value).IsNew)
+                        {
+                            break;
+                        }
+                        TimeLineItem timeLineItem = new TimeLineItem();
+                        abe.a(timeLineItem, e.NewIndex);
+                        // ItemRead is raised before the filter test. Handlers therefore see every
+                        // item that is read, including those the filter then keeps out of abd and
+                        // out of the rows.
+                        OnItemRead(new ItemEventArgs(timeLineItem));
+                        if (FilterConditionApplied != null && !FilterConditionApplied.b(timeLineItem))
+                        {
+                            break;
+                        }
+                        abd.c(timeLineItem);
+                        AddItemRow(timeLineItem);
+                        K();
+                    }
+                    break;
+                // Skipped while aae is false.
+                case ListChangedType.ItemChanged:
+                    if (aae)
+                    {
+                        RefreshRow(e.NewIndex);
+                        K();
+                    }
+                    break;
+                case ListChangedType.ItemDeleted:
+                    // Skipped while aag is false, as it is during RemoveItemFromDataSource.
+                    if (aag)
+                    {
+                        try
+                        {
+                            // The item is read at NewIndex before abe.a(e.NewIndex) drops that
+                            // slot; after that, the index may belong to another item.
+                            TimeLineItem deletedItem = abe[e.NewIndex];
+                            if (aaq != null)
+                            {
+                                JNSX row = aaq.b(e.NewIndex);
+                                if (row != null)
+                                {
+                                    aaq.b(row);
+                                    row.apx();
+                                    aai.apv();
+                                }
+                            }
+                            abd.d(deletedItem);
+                            abe.a(e.NewIndex);
+                            // An index of -1 leaves the removed item with no list position. ajl is
+                            // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
+                            // into the list.
+                            deletedItem.ajm = -1;
+                            deletedItem.ajl = -1;
+                            Q();
+                            K();
+                        }
+                        catch
+                        {
+                        }
+                    }
+                    break;
+                // A reset clears both item collections and rebuilds them from the list.
+                case ListChangedType.Reset:
+                    abe.a();
+                    abd.a();
+                    x();
+                    Q();
+                    break;
+            }
+        }
+
+        /// <summary>
+        /// Does nothing until aaj is set. The Graphics is disposed before t() and Q() run.
+        /// </summary>
+        internal void RebuildRowLayout()
+        {
+            if (aaj != null)
+            {
+                Graphics graphics = base.CreateGraphics();
+                a(graphics, aai.a(), aaj);
+                graphics.Dispose();
+                graphics = null;
+                t();
+                Q();
+            }
+        }
+    }
+}

@@ -1,0 +1,1288 @@
+using System;
+using System.Drawing;
+using System.Drawing.Text;
+using System.Drawing.Drawing2D;
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using System.Drawing.Design;
+using System.Collections;
+using System.Collections.Generic;
+using System.Windows.Forms;
+using System.Windows.Forms.Design;
+using Janus.Windows.TimeLine;
+using Janus.Windows.TimeLine.Internal;
+using Janus.Windows.TimeLine.Design;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+using System.Reflection;
+
+namespace Janus.Windows.TimeLine
+{
+	/// <summary>
+	/// A TimeLine control
+	/// </summary>
+	public partial class TimeLine : ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+	{
+		#region Public Properties
+
+		/// <summary>
+		/// Determines the default AlphaMode used in format styles with AlphaMode empty.
+		/// </summary>
+		[DefaultValue(AlphaMode.Opaque), 
+		Description("Determines the default AlphaMode used in format styles with AlphaMode empty."),
+		Category("Appearance")]
+		public AlphaMode DefaultAlphaMode
+		{
+			get { return abj; }
+			set
+			{
+				if (!Enum.IsDefined(typeof(AlphaMode), value))
+				{
+					throw new InvalidEnumArgumentException();
+				}
+				// Empty is refused because the other Default*AlphaMode properties fall back to
+				// this value when they are Empty.
+				if (value == AlphaMode.Empty)
+				{
+					throw new InvalidOperationException(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎᒉᓙᓛᓘᓙᓎᓛᓝᓢᒉᓌᓊᓗᒉᓗᓘᓝᒉᓋᓎᒉᓎᓖᓙᓝᓢ"));
+				}
+				if (abj != value)
+				{
+					abj = value;
+					Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Represents the default BackColorAlphaMode used in format styles with BackColorAlphaMode empty.
+		/// </summary>
+		[DefaultValue(AlphaMode.Empty), 
+		Description("Represents the default BackColorAlphaMode used in format styles with BackColorAlphaMode empty."),
+		Category("Appearance")]
+		public AlphaMode DefaultBackColorAlphaMode
+		{
+			get { return abk; }
+			set
+			{
+				if (!Enum.IsDefined(typeof(AlphaMode), value))
+				{
+					throw new InvalidEnumArgumentException();
+				}
+				if (abk != value)
+				{
+					abk = value;
+					Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Represents the default ForeColorAlphaMode used in format styles with ForeColorAlphaMode empty.
+		/// </summary>
+		[DefaultValue(AlphaMode.Empty), 
+		Description("Represents the default ForeColorAlphaMode used in format styles with ForeColorAlphaMode empty."),
+		Category("Appearance")]
+		public AlphaMode DefaultForeColorAlphaMode
+		{
+			get { return abl; }
+			set
+			{
+				if (!Enum.IsDefined(typeof(AlphaMode), value))
+				{
+					throw new InvalidEnumArgumentException();
+				}
+				if (abl != value)
+				{
+					abl = value;
+					Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Determines the default alpha level used in format styles with Alpha property empty.
+		/// </summary>
+		[DefaultValue(255), 
+		Description("Determines the default alpha level used in format styles with Alpha property empty."),
+		Category("Appearance")]
+		public int DefaultAlpha
+		{
+			get { return abm; }
+			set
+			{
+				if (value < 0 || value > 255)
+				{
+					throw new ArgumentOutOfRangeException();
+				}
+				if (abm != value)
+				{
+					abm = value;
+					Invalidate();
+				}
+			}
+		}
+
+		internal AlphaMode ResolvedBackColorAlphaMode
+		{
+			get
+			{
+				if (abk == AlphaMode.Empty)
+					return abj;
+				return abk;
+			}
+		}
+		internal AlphaMode ResolvedForeColorAlphaMode
+		{
+			get
+			{
+				if (abl == AlphaMode.Empty)
+					return abj;
+				return abl;
+			}
+		}
+		/// <summary>
+		/// Depends only on DefaultAlphaMode: abm for UseAlpha, 0 for Transparent, otherwise 255.
+		/// </summary>
+		internal int ResolvedAlpha
+		{
+			get
+			{
+				if (abj == AlphaMode.UseAlpha)
+				{
+					return abm;
+				}
+				else if (abj == AlphaMode.Transparent)
+				{
+					return 0;
+				}
+				else
+				{
+					return 255;
+				}
+			}
+		}
+
+		/// <summary>
+		/// The default percentage used in format styles with Blend empty. Valid values are from 0 to 1
+		/// </summary>
+		[DefaultValue(0.0f),
+		Description("The default percentage used in format styles with Blend empty. Valid values are from 0 to 1"),
+		Category("Appearance")]
+		public float DefaultBlend
+		{
+			get { return abn; }
+			set
+			{
+				// The range is checked only when the value changes; 0.0 and 1.0 are both allowed.
+				if (abn != value)
+				{
+					if (value < 0 || value > 1.0)
+					{
+						throw new ArgumentOutOfRangeException(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), global::b.a("ᒽᓑᓎᒉᓟᓊᓕᓞᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓋᓎᓝᓠᓎᓎᓗᒉᒙᒉᓊᓗᓍᒉᒚ"));
+					}
+					abn = value;
+					Invalidate(true);
+				}
+			}
+		}
+
+		/// <summary>
+		/// The color that blends with the BackColor of format styles with Blend greater than 0
+		/// </summary>
+		[Category("Appearance"),
+		Description("The color that blends with the BackColor of format styles with Blend greater than 0")]
+		public Color BlendColor
+		{
+			get { return abo; }
+			set
+			{
+				if (!abo.Equals(value))
+				{
+					abo = value;
+					Invalidate(true);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Resets <see cref="BlendColor"/>.
+		/// </summary>
+		public void ResetBlendColor()
+		{
+			BlendColor = SystemColors.Window;
+		}
+
+		/// <summary>
+		/// Indicates whether <see cref="BlendColor"/> property should be serializaed.
+		/// </summary>
+		/// <returns><b>True</b> if <see cref="BlendColor"/> property should be serialized, otherwise <b>false</b>.</returns>
+		public bool ShouldSerializeBlendColor()
+		{
+			return !abo.Equals(SystemColors.Window);
+		}
+		protected override void OnFontChanged(EventArgs e)
+		{
+			base.OnFontChanged(e);
+			// Automatic row height is the font height plus 13 px, used whenever RowHeight is not
+			// positive.
+			abp = ((int)Font.GetHeight()) + 13;
+			ProcessFilter();
+		}
+
+		/// <summary>
+		/// Specifies the height of the rows on the timeline.
+		/// </summary>
+		public int RowHeight
+		{
+			get
+			{
+				// Any value of 0 or less falls back to the automatic height, but only -1 counts as
+				// the default for serialization.
+				if (abq > 0)
+				{
+					return abq;
+				}
+				else
+				{
+					return abp;
+				}
+			}
+			set
+			{
+				if (abq != value)
+				{
+					abq = value;
+					Q();
+				}
+			}
+		}
+
+		/// <summary>
+		///  Determines whether RowHeight property should be serialized
+		/// </summary>
+		/// <returns>True if RowHeight property should be serialized, otherwise false.</returns>
+		public bool ShouldSerializeRowHeight()
+		{
+			return !(abq == -1);
+		}
+
+		/// <summary>
+		/// Resets row height.
+		/// </summary>
+		public void ResetRowHeight()
+		{
+			RowHeight = -1;
+		}
+
+		#endregion
+
+		/// <summary>
+		/// Initialize Groups
+		/// </summary>
+		private void InitializeGroups()
+		{
+			// With no groups or no data, aao becomes an empty array rather than null.
+			if (yz.Count == 0 || aai == null || aai.a() == null)
+			{
+				aao = new TimeLineGroupRow[0];
+				return;
+			}
+			ArrayList arrayList = new ArrayList();
+			Initialize_Groups(aai.a(), arrayList, null);
+			aao = new TimeLineGroupRow[arrayList.Count];
+			for (int i = 0; i < arrayList.Count; i++)
+			{
+				TimeLineGroupRow timeLineRow = (TimeLineGroupRow)arrayList[i];
+				aao.SetValue(timeLineRow, i);
+			}
+		}
+
+		/// <summary>
+		/// Initialize timeline row within a group.
+		/// </summary>
+		/// <param name="sr">The records holding the groups.</param>
+		/// <param name="hs">The arraylist that we use to store the timeline rows.</param>
+		/// <param name="pj">Parent timeline row. This is null, for the first timeline row.</param>
+		private void Initialize_Groups(JNSY sr, System.Collections.ArrayList hs, TimeLineGroupRow pj)
+		{
+			TimeLineGroupRow row = null;
+			// Depth-first: each group is added before its subgroups, so the list follows the tree
+			// order.
+			foreach (JNSX item in sr)
+			{
+				if (item.a() == RowType.Group)
+				{
+					row = new TimeLineGroupRow(item.a(), item.b(), item.a(), item, this, pj);
+					hs.Add(row);
+					Initialize_Groups(item.a(), hs, row);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Initialize rows
+		/// </summary>
+		private void InitializeTimelineRows(Graphics g, JNSY kc, JNSQ mc)
+		{
+			// Only the innermost level lays out records; hr is the group's indent level, or 0 when
+			// there is no group.
+			if (kc.a() == null)
+			{
+				//If we are in the innermost group
+				if (mc.a().a() != null)
+				{
+					Record_Collect(kc, g, mc, mc.a().a().ail);
+				}
+				else
+				{
+					Record_Collect(kc, g, mc, 0);
+				}
+			}
+			else
+			{
+				JNSQ ass;
+
+				foreach (JNSX schim in kc)
+				{
+					ass = new JNSQ(RowType.Group, schim, mc);
+					ass.c(kc.a().ail);
+
+					// The group row is added before its children's rows, so rows appear in tree
+					// order.
+					abs.a(ass); 
+
+					if (schim.a() != null)
+					{
+						this.InitializeTimelineRows(g, schim.a(), ass);
+
+					}
+				}
+			}
+		}
+
+		#region DateTime related functions
+
+		/// <summary>
+		/// Gets or sets the minimum date that TimeLine can understand.
+		/// </summary>
+		[Description("The minimum allowable date."),
+		Category("Dates"),
+		TypeConverter(typeof(Janus.Windows.TimeLine.Design.DateTimeConverter)),
+		Editor(typeof(Janus.Windows.TimeLine.Design.DateTimeEditor), typeof(UITypeEditor))]
+		public DateTime MinDate
+		{
+			get
+			{
+				return abt;
+			}
+			set
+			{
+				if (abt != value)
+				{
+					if (value > abu)
+					{
+						throw new ArgumentOutOfRangeException(global::b.a("ᒽᓑᓎᒉᒶᓒᓗᒭᓊᓝᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓕᓘᓠᓎᓛᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓑᓊᓗᒉᓝᓑᓎᒉᒶᓊᓡᒭᓊᓝᓎ"));
+					}
+					// The lower bound is Feb 1 of year 1, which is also the value set by
+					// ResetMinDate (DateTime.MinValue plus one month).
+					if (value.Date < new DateTime(1, 2, 1))
+					{
+						throw new ArgumentOutOfRangeException(value.ToShortDateString() + global::b.a("ᒉᓒᓜᒉᓗᓘᓝᒉᓊᒉᓟᓊᓕᓒᓍᒉᓟᓊᓕᓞᓎᒉᓏᓘᓛᒉᒐᒶᓒᓗᒭᓊᓝᓎᒐᒗᒉᒉᒐᒶᓒᓗᒭᓊᓝᓎᒐᒉᓖᓞᓜᓝᒉᓋᓎᒉᓐᓛᓎᓊᓝᓎᓛᒉᓝᓑᓊᓗᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓘᒉᒛᒘᒚᒘᒙᒙᒙᒚ"));
+					}
+					abt = value;
+					// FirstDate is pulled up so it never lies before the new minimum.
+					if (abt > FirstDate)
+					{
+						FirstDate = abt;
+					}
+					ProcessFilter();
+					Q();
+				}
+			}
+		}
+
+		public bool ShouldSerializeMinDate()
+		{
+			return !abt.Equals(DateTime.MinValue.Date.AddMonths(1));
+		}
+
+		public void ResetMinDate()
+		{
+			MinDate = DateTime.MinValue.Date.AddMonths(1);
+		}
+
+		/// <summary>
+		/// Gets or sets the maximum date that TimeLine can understand.
+		/// </summary>
+		[Description("The maximum allowable date"),
+		Category("Dates")]
+		public DateTime MaxDate
+		{
+			get
+			{
+				return abu;
+			}
+			set
+			{
+				if (abu != value)
+				{
+					if (value < abt)
+					{
+						throw new ArgumentOutOfRangeException(global::b.a("ᒽᓑᓎᒉᒶᓊᓡᒭᓊᓝᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓐᓛᓎᓊᓝᓎᓛᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓑᓊᓗᒉᓝᓑᓎᒉᒶᓒᓗᒭᓊᓝᓎ"));
+					}
+					// The upper bound, 9998-12-31, matches ResetMaxDate (DateTime.MaxValue.Date
+					// minus one year).
+					if (value.Date > new DateTime(9998, 12, 31))
+					{
+						throw new ArgumentOutOfRangeException(value.ToShortDateString() + global::b.a("ᒉᓒᓜᒉᓗᓘᓝᒉᓊᒉᓟᓊᓕᓒᓍᒉᓟᓊᓕᓞᓎᒉᓏᓘᓛᒉᒐᒶᓊᓡᒭᓊᓝᓎᒐᒗᒉᒉᒐᒶᓊᓡᒭᓊᓝᓎᒐᒉᓖᓞᓜᓝᒉᓋᓎᒉᓕᓘᓠᓎᓛᒉᓝᓑᓊᓗᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓘᒉᒚᒛᒘᒜᒚᒘᒢᒢᒢᒡ"));
+					}
+					abu = value;
+					// When the new maximum is before yg, FirstDate moves back to it.
+					if (abu < yg)
+					{
+						FirstDate = abu;
+					}
+					ProcessFilter();
+					Q();
+				}
+			}
+		}
+
+		public void ResetMaxDate()
+		{
+			MaxDate = DateTime.MaxValue.Date.AddYears(-1);
+		}
+
+		/// <summary>
+		/// Sees whether MaxDate property should be serialized
+		/// </summary>
+		/// <returns>True if MaxDate porperty should be serialized otherwise false.</returns>
+		public bool ShouldSerializeMaxDate()
+		{
+			return !abu.Equals(DateTime.MaxValue.Date.AddYears(-1));
+		}
+
+		/// <summary>
+		/// Find whether the DateTime range occurs in the displayed timeline.
+		/// </summary>
+		/// <param name="left">left date.</param>
+		/// <param name="right">right date.</param>
+		private bool DateRangeExistsInTimeline(double left, double right)
+		{
+			// True if left lies inside [acc, acd] or the span crosses the range. With acc 10 and
+			// acd 20, a span 5..12 is true and 21..30 is false.
+			if (left >= acc && left <= acd)
+			{
+				return true;
+			}
+
+			if (right > acc && left < acd)
+			{
+				return true;
+			}
+
+			return false;
+		}
+
+		#endregion
+
+		#region TimelineItems Settings
+
+		/// <summary>
+		/// Specifies if a bar indicating the duration should be displayed on top of the items.
+		/// </summary>
+		[Description("Specifies if a bar indicating the duration should be displayed on top of the items."),
+		Category("TimeLine Items"),
+		DefaultValue(true)]
+		public bool ShowItemsDurationBar
+		{
+			get
+			{
+				return abx;
+			}
+			set
+			{
+				if (abx != value)
+				{
+					abx = value;
+					Invalidate();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Specifies if the text of the items should be displayed.
+		/// </summary>
+		[Description("Specifies if the text of the items should be displayed."),
+		Category("TimeLine Items"),
+		DefaultValue(true)]
+		public bool ShowLabel
+		{
+			get
+			{
+				return aby;
+			}
+			set
+			{
+				if (aby != value)
+				{
+					aby = value;
+					ProcessFilter();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Indicates maximum number of characters displayed in an item.
+		/// </summary>
+		[Description("Indicates maximum number of characters displayed in an item."),
+		Category("TimeLine Items"),
+		DefaultValue(-1)]
+		public int MaximumLabelLength
+		{
+			get
+			{
+				return abz;
+			}
+			set
+			{
+				if (abz != value)
+				{
+					abz = value;
+					ProcessFilter();
+				}
+			}
+		}
+
+		/// <summary>
+		/// Indicates whether multiselect is allowed
+		/// </summary>
+		[Description("Indicates whether multiselect is allowed"),
+		Category("Behavior"),
+		DefaultValue(true)]
+		public bool MultiSelect
+		{
+			get
+			{
+				return aca;
+			}
+			set
+			{
+				aca = value;
+			}
+		}
+		/// <summary>
+		/// Indicates the minimum allowed width for the items
+		/// </summary>
+		[Description("Indicates the minimum allowed width for the items"),
+		DefaultValue(20),
+		Category("TimeLine Items")]
+		public int MinItemWidth
+		{
+			get
+			{
+				return acb;
+			}
+			set
+			{
+				if (acb != value)
+				{
+					// Values below 2 are stored as 2.
+					if (value < 2)
+					{
+						value = 2;
+					}
+					acb = value;
+					ProcessFilter();
+				}
+			}
+		}
+
+		#endregion
+
+		/// <summary>
+		/// Combines First date (if visible) and Second date  to 
+		/// produce the display string for an item in the timeline
+		/// </summary>
+		/// <param name="record">Item to be in question</param>
+		/// <returns>Item's text</returns>
+		internal string GenerateItemText(TimeLineItem record)
+		{
+			string stringToUse = global::b.a("");
+			if (aal != string.Empty)
+			{
+				stringToUse = aal + global::b.a("ᒉ") ;
+			}
+			stringToUse += record.Text;
+			if (aam != string.Empty)
+			{
+				stringToUse = stringToUse + global::b.a("ᒉ") + aam;
+			}
+			stringToUse = stringToUse.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
+			// The limit counts the prefix and suffix too. With abz 10, a 25-character string keeps
+			// 10 characters plus the appended marker. A negative abz turns truncation off.
+			if (abz >= 0 && stringToUse.Length > abz)
+			{
+				stringToUse = stringToUse.Remove(abz, stringToUse.Length - abz) + global::b.a("ᒗᒗᒗ");
+			}
+			return stringToUse;
+		}
+
+		/// <summary>
+		/// Lays the given records out into timeline rows.
+		/// </summary>
+		private void Record_Collect(JNSY Rs, Graphics panel, JNSQ dt, int hr)
+		{
+			// s() runs once, on the first collection after aak is set.
+			if (aak)
+			{
+				s();
+				aak = false;
+			}
+			int W = 0;
+			JNST wUnavailable = new JNST();
+			float pixelsPerInterval = ((float)yh);
+			StringFormat stringFormat = new StringFormat();
+			stringFormat.LineAlignment = StringAlignment.Center;
+			stringFormat.FormatFlags |= StringFormatFlags.NoWrap;
+			stringFormat.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
+			string stringToUse = global::b.a("");
+			TimeLineFormatStyle currentFormatStyle = new TimeLineFormatStyle(adz);
+			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.c();
+			bool cancelPresort = ShowLastGroupAsRowHeader && yz.Count > 0;
+			int numRowsBeforeUpdate = abs.Count;
+			foreach (JNSX tmpi in Rs)
+			{
+				TimeLineItem record2 = tmpi.a();
+				record2.a(hr);
+				DateTime timelineItemStartTime;
+				object lsb = record2.StartTime;
+				DateTime doitnow = record2.EndTime;
+				// Items whose StartTime is DBNull get no row at all. A start that fails the cast
+				// is placed at DateTime.MinValue.
+				if (lsb != System.DBNull.Value)
+				{
+					timelineItemStartTime = DateTime.MinValue;
+					try
+					{
+						timelineItemStartTime = (DateTime)lsb;
+					}
+					catch { }
+					double leftCoordinate = DateTimeToPixelX(MinDate, timelineItemStartTime);
+					if (aby)
+					{
+						stringToUse = GenerateItemText(record2);
+					}
+					bool doesNotFitAnywhere = true;
+					double rightCoordinate;
+					// Each lane holds its right edge in intervals. The item goes into the first
+					// lane that ends at or before its left edge. With a row header, the first lane
+					// always takes it, so every item shares one lane.
+					foreach (JNSS item in wUnavailable)
+					{
+						if ((processGroupAsRowHeader || item.a() <= leftCoordinate))
+						{
+							doesNotFitAnywhere = false;
+							rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
+							//temporarily setting the right X
+							item.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
+							record2.c(rightCoordinate);
+							if (rightCoordinate + leftCoordinate > item.a())
+							{
+								item.a(rightCoordinate + leftCoordinate);
+							}
+							record2.d(item.a());
+							record2.a(leftCoordinate);
+							record2.d(item.a());
+							break;
+						}
+					}
+					// No lane had room, so a new lane and a new record row are added. W counts
+					// these rows for dt.
+					if (doesNotFitAnywhere)
+					{
+						++W;
+						JNSQ jZw = new JNSQ(RowType.Record, hr, dt);
+						if (cancelPresort && dt != null)
+						{
+							TimeLineGroupRow jCourse = this.a(dt.a().b(), hr, dt.a());
+							jZw.a(jCourse);
+						}
+						JNSS Dn = wUnavailable.a();
+						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
+						Dn.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
+						record2.c(rightCoordinate);
+						if (rightCoordinate + leftCoordinate > Dn.a())
+						{
+							Dn.a(rightCoordinate + leftCoordinate);
+						}
+						record2.d(Dn.a());
+						record2.a(leftCoordinate);
+						record2.d(Dn.a());
+						abs.a(jZw);
+					}
+				}
+			}
+			if (cancelPresort)
+			{
+				JNSQ TgroupRow;
+				int width, x, currentRow;
+				Rectangle groupRowHeaderRectangle;
+				int count;
+				JNSQ TgroupRow1;
+				TgroupRow = abs.a(numRowsBeforeUpdate);
+
+				// Calculate the dimensions of the rectangle to draw around this
+				width = RowHeaderWidth;
+				currentRow = hr;
+				// The header is indented by ael pixels for each group level hr.
+				x = ClientRectangle.Left + this.ael * currentRow;
+				// Rows overlap by one shared border pixel: three rows of height 25 span 25*3 - 2 =
+				// 73 px.
+				int height = RowHeight * (abs.Count - numRowsBeforeUpdate) - (abs.Count - (numRowsBeforeUpdate + 1));
+				groupRowHeaderRectangle = new Rectangle(x, 0, width, height);
+				TgroupRow.b(groupRowHeaderRectangle);
+
+				// Only the first row added here keeps the header rectangle. The rest get
+				// Rectangle.Empty, so the header is drawn once across them all.
+				for (count = numRowsBeforeUpdate + 1; count < abs.Count; ++count)
+				{
+					TgroupRow1 = abs.a(count);
+					TgroupRow1.b(Rectangle.Empty);
+				}
+			}
+			dt.a(W);
+
+			currentFormatStyle.aqy();
+		}
+
+		/// <summary>
+		/// Gets the size mode of the items.
+		/// </summary>
+		private ItemSizeMode GetItemSizeMode()
+		{
+			return this.ItemSizeMode;
+		}
+
+		/// <summary>
+		/// Computes the width of the item (in pixels) in the graph.
+		/// </summary>
+		internal float MeasureString(Graphics g, string text, TimeLineItem record, StringFormat stringFormat, TimeLineFormatStyle formatStyle)
+		{
+			// FixedWidth ignores text and images and always returns MinItemWidth.
+			if (GetItemSizeMode() == ItemSizeMode.FixedWidth)
+			{
+				return acb;
+			}
+			float width = 0;
+
+			//compute image
+			width += s(record);
+			if (width > 0)
+			{
+				width += 2;
+			}
+
+			TimeLineFormatStyle currentStyle = formatStyle;
+			if (!record.FormatStyle.b())
+			{
+				currentStyle = currentStyle.aqz(record.FormatStyle);
+			}
+			TimeLineFormatStyle matchedStyle = currentStyle;
+
+			//Finding matching styles:											
+			foreach (TimeLineFormatCondition condition in aeq)
+			{
+				if (condition.Enabled && condition.a(record))
+				{
+					//Compute imageIndex
+					if (condition.ImageIndex != -1 && width == 0)
+					{
+						ImageList im = ag();
+
+						if (condition.ImageIndex < im.Images.Count)
+						{
+							width = im.ImageSize.Width;
+						}
+					}
+
+					// Merging conditions stack onto earlier matches. A non-merging one restarts
+					// from the item's base style, which drops earlier matches.
+					if (condition.AllowMerge)
+					{
+						matchedStyle = matchedStyle.aqz(condition.FormatStyle);
+					}
+					else
+					{
+						matchedStyle = currentStyle.aqz(condition.FormatStyle);
+					}
+				}
+
+			}
+			//Compute text width.
+			width += g.MeasureString(text, matchedStyle.ara(Font), 0, stringFormat).Width + 4;
+			matchedStyle.aqy();
+			currentStyle.aqy();
+			return width;
+		}
+
+		/// <summary>
+		/// Computes the number of intervals between the two given times.
+		/// </summary>
+		/// <param name="startDateTime">The DateTime from which we compute the number of intervals.</param>
+		/// <param name="endDateTime">The number of intervals to this DateTime is returned.</param>
+		/// <returns>The numbers of intervals between the two times.</returns>
+		internal double DateTimeToPixelX(DateTime startDateTime, DateTime endDateTime)
+		{
+			double leftCoordinate = 0;
+			switch (BottomTier.Interval)
+			{
+				case TimeLineInterval.Year:
+					// Whole years divided by Count, plus the day-of-year difference as a fraction
+					// of the end year's length. Start Jan 1, 2020 and end Jul 1, 2021 give 1 +
+					// 181/365 ≈ 1.496.
+					leftCoordinate = (double)(endDateTime.Year - startDateTime.Year) / (double)BottomTier.Count;
+					double daysDiff = (double)endDateTime.DayOfYear - (double)startDateTime.DayOfYear;
+					if (DateTime.IsLeapYear(endDateTime.Year))
+					{
+						leftCoordinate += (double)daysDiff / (double)366 / (double)BottomTier.Count;
+					}
+					else
+					{
+						leftCoordinate += (double)daysDiff / (double)365 / (double)BottomTier.Count;
+					}
+					break;
+				case TimeLineInterval.Month:
+					// The start day is kept before the start is moved to the 1st, so partial
+					// months count from the real day. Jan 10 to Mar 25 with Count 1 gives 2 +
+					// 15/31 ≈ 2.48. This case divides by aee.Count, not BottomTier.Count.
+					int day = startDateTime.Day;
+					startDateTime = new DateTime(startDateTime.Year, startDateTime.Month, 1);
+					leftCoordinate = endDateTime.Year - startDateTime.Year;
+					leftCoordinate *= 12d / (double)aee.Count;
+					leftCoordinate += (double)(endDateTime.Month - startDateTime.Month) / (double)aee.Count;
+					int daysInCurrentMonth = DateTime.DaysInMonth(endDateTime.Year, endDateTime.Month);
+					int daysDiff2 = endDateTime.Day - day;
+					leftCoordinate += (double)daysDiff2 / (double)daysInCurrentMonth / aee.Count;
+					break;
+				case TimeLineInterval.Week:
+					startDateTime = startDateTime.Date;
+					TimeSpan diffs = endDateTime.Date.Subtract(startDateTime.Date);
+					// acl is seconds per bottom interval times Count, so 86400/(acl/7) is 1/Count.
+					// 14 days with Count 1 gives 14/7 = 2 intervals.
+					leftCoordinate = diffs.TotalDays / 7 * (86400d / (acl / 7d));
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) / 7 * (86400d / (acl / 7d));
+					break;
+				default:
+					TimeSpan days = endDateTime.Date.Subtract(startDateTime.Date);
+					leftCoordinate = days.TotalDays * (86400 / (double)acl);
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) * (86400 / (double)acl);
+					break;
+			}
+			return leftCoordinate;
+		}
+
+		/// <summary>
+		/// Computes the Bottom,Middle, Top tier settings
+		/// </summary>
+		private void CalculateChunks(Graphics g)
+		{
+			if (aef == TimescaleTiers.ThreeTiers)
+			{
+				// Hidden tiers get height 0, so the sum passed to base.a counts only visible
+				// tiers.
+				TopTier.a((int)aec.Font.GetHeight(g) + 14);
+				// aco is measured from the top tier with three tiers and from the middle tier with
+				// two. It is not set here with one tier.
+				aco = (int)g.MeasureString(global::b.a("ᓀ"), aec.Font, 0).Width;
+			}
+			else
+			{
+				TopTier.a(0);
+			}
+			if (aef != TimescaleTiers.OneTier)
+			{
+				MiddleTier.a((int)aed.Font.GetHeight(g) + 14);
+				if (this.TimescaleTiers == TimescaleTiers.TwoTiers)
+				{
+					aco = (int)g.MeasureString(global::b.a("ᓀ"), MiddleTier.Font, 0).Width;
+				}
+			}
+			else
+			{
+				MiddleTier.a(0);
+			}
+
+			BottomTier.a((int)aee.Font.GetHeight(g) + 14);
+			acn = (int)g.MeasureString(global::b.a("ᓀ"), BottomTier.Font, 0).Width;
+
+			base.a(TopTier.a() +
+				MiddleTier.a() + BottomTier.a());
+
+			ack = false;
+
+			if (BottomTier.c())
+			{
+				if (BottomTier.Interval == TimeLineInterval.Day)
+				{
+					// With Day intervals the range snaps to whole days: an End of 14:30 on the 5th
+					// becomes 00:00 on the 6th.
+					adp.Start = adp.Start.Date;
+					if (adp.End.TimeOfDay != TimeSpan.Zero)
+					{
+						adp.End = adp.End.Date.AddDays(1);
+					}
+				}
+				a(g);
+				switch (BottomTier.Interval)
+				{
+					case TimeLineInterval.Hour:
+						acl = 3600;
+						break;
+					case TimeLineInterval.Day:
+						acl = 86400;
+						break;
+					case TimeLineInterval.Week:
+						acl = 604800;
+						break;
+					case TimeLineInterval.Second:
+						acl = 1;
+						break;
+					case TimeLineInterval.Minute:
+						acl = 60;
+						break;
+					case TimeLineInterval.Year:
+					case TimeLineInterval.Month:
+						FirstDate = yg.Date;
+						acl = 86400;
+						break;
+				}
+
+				// Multiplied after the switch, so every interval's unit, including the 86400 for
+				// Year and Month, is scaled by Count.
+				acl = acl * BottomTier.Count;
+				adq = adp.End;
+
+				ProcessFilter();
+				Q();
+
+				BottomTier.b(false);
+			}
+		}
+
+		/// <summary>
+		/// Computes the positions for the Bottom,Middle, Top rectangles
+		/// </summary>
+		private void ComputeDateTierCoordinates()
+		{
+			int top = ClientRectangle.Top;
+			int left = ClientRectangle.Left;
+			if (aef == TimescaleTiers.ThreeTiers)
+			{
+				TopTier.a(new Rectangle(left, top, ClientRectangle.Width, TopTier.a()));
+				top += TopTier.a() + 1;
+			}
+			else
+			{
+				TopTier.a(Rectangle.Empty);
+			}
+			if (aef != TimescaleTiers.OneTier)
+			{
+				MiddleTier.a(new Rectangle(left, top, ClientRectangle.Width, MiddleTier.a()));
+				// Tiers are stacked downward with one pixel between them.
+				top += aed.a() + 1;
+			}
+			else
+			{
+				MiddleTier.a(Rectangle.Empty);
+			}
+			
+			BottomTier.a(new Rectangle(left, top, ClientRectangle.Width, BottomTier.a()));
+			
+		}
+
+		/// <summary>
+		/// Draws the timeline
+		/// </summary>
+		private void DrawTimeline(Graphics graphics)
+		{
+			base.c(true);
+			ComputeDateTierCoordinates();
+			if (aap != null && aap.Count > 0)
+			{
+				// Rows per page also count the one shared pixel: height 300, header 60 and
+				// RowHeight 25 give 240/24 = 10 rows.
+				base.b(0, aap.Count - 1, (ClientRectangle.Height - base.h()) / (RowHeight - 1), aeo.b());
+			}
+			else
+			{
+				base.b(0, 0, (ClientRectangle.Height - base.h()) / (RowHeight - 1), 0);
+			}
+			// Showing or hiding the scrollbar changes the client area, so the layout is recomputed
+			// from the start with the new state.
+			if ((ClientRectangle.Height - base.h()) / (RowHeight - 1) >= aap.Count)
+			{
+				if (base.k())
+				{
+					base.b(false);
+					// the DrawTimeline function calculates for scrolling too ! call it again
+					DrawTimeline(graphics);
+					return;
+				}
+			}
+			else
+			{
+				if (!base.k())
+				{
+					base.b(true);
+					// the DrawTimeline function calculates for scrolling too ! call it again
+					DrawTimeline(graphics);
+					return;
+				}
+			}
+
+			acc = DateTimeToPixelX(abt, yg);
+			int numOfIntervals = ClientRectangle.Width / yh;
+			abr = ClientRectangle.Left;
+
+			DateTime upperDateMiddle = this.a(yg, BottomTier.Interval, BottomTier.Count);
+
+			switch (BottomTier.Interval)
+			{
+				case TimeLineInterval.Second:
+					// he is -1 only until its first computation here; afterwards the stored value
+					// is reused.
+					if (he == -1)
+					{
+						he = (120 + numOfIntervals / 2) * 11;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
+					if (upperDateMiddle != yg)
+					{
+						// Moves the first interval left by the part of it that yg lies past its
+						// start. With Day, yh 100 and yg at 06:00, abr drops by 25.
+						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					}
+					break;
+				case TimeLineInterval.Minute:
+					if (he == -1)
+					{
+						he = (120 + numOfIntervals / 2) * 11;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
+					if (upperDateMiddle != yg)
+					{
+						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					}
+					else
+					{
+						abr -= (float)yg.TimeOfDay.Seconds / (float)acl * yh;
+					}
+					break;
+				case TimeLineInterval.Hour:
+					if (he == -1)
+					{
+						he = (77 + numOfIntervals / 2) * 11;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / yh, he);
+					if (upperDateMiddle != yg)
+					{
+						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					}
+					else
+					{
+						abr -= (float)(yg.TimeOfDay.Minutes * 60 + yg.TimeOfDay.Seconds) / (float)acl * yh;
+					}
+					break;
+				case TimeLineInterval.Month:
+					if (he == -1)
+					{
+						he = 12 + numOfIntervals / 2;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / yh, he);
+
+					int numDaysInMonth = DateTime.DaysInMonth(FirstDate.Year, FirstDate.Month);
+					if (upperDateMiddle.Month != yg.Month || upperDateMiddle.Year != yg.Year)
+					{
+						abr -= (((float)((yg.Year - upperDateMiddle.Year) * 12)) * yh) / (int)BottomTier.Interval;
+						abr -= ((float)(yg.Month - upperDateMiddle.Month) * yh) / aee.Count;
+					}
+					abr -= (yg.Day - 1) * ((float)yh / numDaysInMonth) / BottomTier.Count;
+					break;
+				case TimeLineInterval.Week:
+					if (he == -1)
+					{
+						he = (23 + numOfIntervals / 2) * 11;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / yh, he);
+					abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					break;
+				case TimeLineInterval.Year:
+
+					System.Globalization.DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInMonth(yg.Year, yg.Month);
+					
+					if (he == -1)
+					{
+						he = 12 + numOfIntervals / 2;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, he);
+					if (upperDateMiddle.Year != yg.Year)
+					{
+						abr -= (((float)(yg.Year - upperDateMiddle.Year) * yh)) / aee.Count;
+					}
+					if (DateTime.IsLeapYear(FirstDate.Year))
+					{
+						abr -= (yg.DayOfYear - 1) * (yh / 366f);
+					}
+					else
+					{
+						abr -= (yg.DayOfYear - 1) * (yh / 365f);
+					}
+					break;
+				case TimeLineInterval.Day:
+					if (he == -1)
+					{
+						he = (41 + numOfIntervals / 2) * 11;
+						base.m().c(11);
+						base.m().g(11);
+					}
+					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / yh, he);
+					if (upperDateMiddle != yg)
+					{
+						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					}
+					else
+					{
+						abr -= (float)yg.TimeOfDay.TotalSeconds / acl * yh;
+					}
+					break;
+			}
+
+			// Determine the last DateTime shown on the TimeLine
+			if (BottomTier.Interval == TimeLineInterval.Year)
+			{
+				a(yg.AddYears((int)((float)ClientRectangle.Width / (float)yh * BottomTier.Count) + 1));
+			}
+			else if (BottomTier.Interval == TimeLineInterval.Month)
+			{
+				a(yg.AddMonths((int)((float)ClientRectangle.Width / (float)yh * BottomTier.Count) + 1));
+			}
+			else
+			{
+				// Ends one interval past the right edge: width 800, yh 100 and acl 3600 give
+				// 8*3600 + 3600 = 32400 s, nine hours past yg.
+				a(yg.AddSeconds((float)((float)ClientRectangle.Width / (float)yh) * acl + acl));
+			}
+
+
+
+			// base.c is turned off only when the whole MinDate..MaxDate span is already in view.
+			if (FirstDate <= MinDate && ace >= MaxDate)
+			{
+				base.c(false);
+			}
+			else
+			{
+				base.c(true);
+			}
+
+			// acc and acd bound the visible range in intervals from MinDate;
+			// DateRangeExistsInTimeline tests against them.
+			acd = DateTimeToPixelX(abt, ace);
+
+			H();
+
+			if (ad() != null && adk != null)
+			{
+				Rectangle rectangle1 = JNSAG.a(adj.akf);
+				// The editor's left edge may not enter the row header indent for its level. it and
+				// iu record whether the left or right edge was cut.
+				int num3 = ClientRectangle.Left + ael * adj.a() + 1;
+				if (rectangle1.X < num3)
+				{
+					int num4 = num3 - rectangle1.X;
+					adk.it = false;
+					rectangle1.Width -= num4;
+					rectangle1.X = num3;
+				}
+				else
+				{
+					adk.it = true;
+				}
+				if (rectangle1.Right > ClientRectangle.Right)
+				{
+					int num5 = rectangle1.Right - ClientRectangle.Right;
+					adk.iu = false;
+					rectangle1.Width -= num5;
+				}
+				else
+				{
+					adk.iu = true;
+				}
+				adk.Bounds = rectangle1;
+			}
+			acf = false;
+		}
+
+		/// <summary>
+		/// Marks the timeline items for reprocessing and repaints the control.
+		/// </summary>
+		internal void ProcessFilter()
+		{
+			// Only flags the work; it is done on the next paint.
+			acg = true;
+			Invalidate();
+		}
+
+		/// <summary>
+		/// Rebuilds the timeline rows from the records and repaints the control.
+		/// </summary>
+		internal void RebuildRows()
+		{
+			if (yw && !aey)
+			{
+				//Clear timeline record list
+				if (abs != null)
+				{
+					abs.Clear();
+				}
+				//Reinitialize timeline records
+				if (!ach && aai != null)
+				{
+					JNSQ jNo = new JNSQ(RowType.SourceRow, aai, (JNSQ)null);
+					Graphics g = CreateGraphics();
+					InitializeTimelineRows(g, aai.a(), jNo);
+					t();
+					g.Dispose();
+					g = null;
+				}
+				//No need to process format conditions
+				acg = false;
+			}
+			acf = true;
+			Invalidate();
+		}
+
+		/// <summary>
+		/// Stops the rows from being rebuilt and recalculates the control.
+		/// </summary>
+		internal void StopRowGeneration()
+		{
+			ach = true;
+			Q();
+		}
+	}
+}

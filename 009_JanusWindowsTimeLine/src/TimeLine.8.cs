@@ -1,0 +1,1644 @@
+using System;
+using System.Drawing;
+using System.ComponentModel;
+using System.Globalization;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+
+using Janus.Windows.TimeLine.Internal;
+
+namespace Janus.Windows.TimeLine
+{
+	/// <summary>
+	/// Represents the control that displays items through time.
+	/// </summary>
+	public partial class TimeLine : ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl, IJanusFieldOwner, ITextBoxOwner
+	{
+		#region Methods
+
+		/// <summary>
+		/// Updates the columns of the internal DataTable to reflect a change of a field.
+		/// </summary>
+		internal void UpdateFieldColumn(TimeLineField field, EditType editType)
+		{
+			// Columns change only when u() holds and aas exists. A Change edit needs no column
+			// work.
+			if (this.u() && this.aas != null)
+			{
+				switch (editType)
+				{
+					case EditType.Change:
+						break;
+					case EditType.Add:
+						// The column name is the field's DataMember. DataColumnCollection.Add
+						// throws if that name already exists, and Remove throws if it does not.
+						this.aas.Columns.Add(field.DataMember, field.Type);
+						return;
+					case EditType.Remove:
+						this.aas.Columns.Remove(field.DataMember);
+						return;
+					case EditType.Clear:
+						this.v();
+						return;
+					default:
+						return;
+				}
+			}
+		}
+
+		/// <summary>
+		/// Prevent the TimeLine from validating the TimeScaleTiers.
+		/// </summary>
+		public void SuspendTimescaleValidation()
+		{
+			this.aci = false;
+			this.SaveTimescales();
+		}
+
+		/// <summary>
+		/// Allow the TimeLine to validate the TimeScaleTiers.
+		/// </summary>
+		public void ResumeTimescaleValidation()
+		{
+			// aci is set before validating, because ValidateTimescales passes everything while aci
+			// is false.
+			this.aci = true;
+			if (!this.ValidateTimescales(this.aef))
+			{
+				// On failure, the tiers go back to the snapshot taken by
+				// SuspendTimescaleValidation before the throw. Layout is invalidated only on
+				// success.
+				this.RestoreTimescales();
+				throw new ArgumentException("The timescales cannot be used with this TimeLine. Time intervals of the list below cannot be exceeded by the time intervals of the list above it [from top to bottom, lower times shouldn't exceed higher times, and vice versa].\n\nThis information is based on the following facts:\nTotal number of Hours, Minutes and Seconds in a day are 24, 1440, and 86400 respectively,\nTotal number of 7 days in a month are 4 (n.B.: thus 4 weeks).\nTotal number of 12 months in a year are 12.");
+			}
+			this.InvalidateLayout();
+		}
+
+		private void SaveTimescales()
+		{
+			// aef and the three objects are saved as one set, and RestoreTimescales reads back
+			// exactly this set. A new tier field needs adding to both.
+			this.acj = this.aef;
+			this.aec.asa();
+			this.aed.asa();
+			this.aee.asa();
+		}
+
+		private void RestoreTimescales()
+		{
+			this.aef = this.acj;
+			this.aec.asb();
+			this.aed.asb();
+			this.aee.asb();
+		}
+
+		internal void InvalidateLayout()
+		{
+			// ack requests the layout pass (b), and acf, set by InvalidateItems, requests the item
+			// pass (c).
+			this.ack = true;
+			this.InvalidateItems();
+		}
+
+		internal bool ValidateTimescales(TimescaleTiers timescaleTiersValue)
+		{
+			// Returns true without checking while validation is suspended, when aey is set, or
+			// when there are no tiers.
+			if (!this.aci)
+			{
+				return true;
+			}
+			if (this.aey)
+			{
+				return true;
+			}
+			if (this.TimescaleTiers == TimescaleTiers.NoTier)
+			{
+				return true;
+			}
+			// Bottom must not exceed middle. Top is compared only in three-tier mode.
+			if (!this.IsTimescaleOrderValid(this.BottomTier, this.MiddleTier))
+			{
+				return false;
+			}
+			if (this.TimescaleTiers != TimescaleTiers.ThreeTiers)
+			{
+				return true;
+			}
+			if (!this.IsTimescaleOrderValid(this.MiddleTier, this.TopTier))
+			{
+				return false;
+			}
+			return true;
+		}
+
+		/// <summary>
+		/// Both scales are converted to seconds, with a month fixed at 28 days (2419200) and a year
+		/// at 365 days (31536000). The first argument is valid as long as it is no longer than the
+		/// second, and equal lengths pass. For example, 15 minutes (900) against 1 hour (3600)
+		/// passes, but 2 hours (7200) against 1 hour fails.
+		/// </summary>
+		internal bool IsTimescaleOrderValid(Timescale timescaleUpper, Timescale timescaleLower)
+		{
+			// An interval outside the cases leaves its side at 0. The products are int, and 68
+			// years (2,144,448,000) is the largest year count that fits.
+			int num = 0;
+			int num2 = 0;
+			switch (timescaleUpper.Interval)
+			{
+				case TimeLineInterval.Second:
+					num = timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Minute:
+					num = 60 * timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Hour:
+					num = 3600 * timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Day:
+					num = 86400 * timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Week:
+					num = 604800 * timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Month:
+					num = 2419200 * timescaleUpper.Count;
+					break;
+				case TimeLineInterval.Year:
+					num = 31536000 * timescaleUpper.Count;
+					break;
+			}
+				switch (timescaleLower.Interval)
+				{
+					case TimeLineInterval.Second:
+						num2 = timescaleLower.Count;
+						break;
+					case TimeLineInterval.Minute:
+						num2 = 60 * timescaleLower.Count;
+						break;
+					case TimeLineInterval.Hour:
+						num2 = 3600 * timescaleLower.Count;
+						break;
+					case TimeLineInterval.Day:
+						num2 = 86400 * timescaleLower.Count;
+						break;
+					case TimeLineInterval.Week:
+						num2 = 604800 * timescaleLower.Count;
+						break;
+					case TimeLineInterval.Month:
+						num2 = 2419200 * timescaleLower.Count;
+						break;
+					case TimeLineInterval.Year:
+						num2 = 31536000 * timescaleLower.Count;
+						break;
+				}
+			if (num > num2)
+			{
+				return false;
+			}
+			return true;
+		}
+
+		internal void InvalidateItems()
+		{
+			this.acf = true;
+			base.Invalidate();
+		}
+
+		internal void ProcessItemChange(object obj, TimeLineItem timeLineItem, EditType editType)
+		{
+			switch (editType)
+			{
+				case EditType.Add:
+					// Only adds coming from abd are checked against FilterConditionApplied and
+					// passed to abe. Adds from other sources go straight to f.
+					if (obj == this.abd)
+					{
+						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.b(timeLineItem))
+						{
+							this.abd.d(timeLineItem);
+						}
+						this.abe.c(timeLineItem);
+					}
+					this.f(timeLineItem);
+					break;
+				case EditType.Change:
+				{
+					this.g(timeLineItem);
+					break;
+				}
+				case EditType.Remove:
+					this.e(timeLineItem);
+					if (obj == this.abd)
+					{
+						this.abe.d(timeLineItem);
+					}
+					this.InvalidateItems();
+					timeLineItem.ajl = -1;
+					break;
+				case EditType.Clear:
+					this.p((TimeLineItem)null);
+					this.M();
+					break;
+			}
+
+            // K runs after every edit, including unmatched edit types.
+            this.K();
+		}
+
+        /// <summary>
+        /// Processes Windows messages.
+        /// </summary>
+        /// <param name="msg">The Windows Message to process.</param>
+        protected override void WndProc(ref Message msg)
+        {
+            // The wheel message is handled here and never passed to base.WndProc, so no default
+            // wheel scrolling runs on top of this.
+            if (msg.Msg == 0x20a)
+            {
+                // WM_MOUSEWHEEL keeps the wheel distance in the high word of WParam, and 120 is
+                // one notch. With no keys held, a WParam of 0x00780000 gives 7864320 / 65536 =
+                // 120, then 120 / 120 = 1 notch. Anything under a full notch gives 0.
+                int delta = (int)(long)msg.WParam / 65536 / 120;
+                this.ScrollByWheel(delta);
+                return;
+            }
+
+            base.WndProc(ref msg);
+        }
+
+        private void ScrollByWheel(int msgMouseWheelDelta)
+        {
+            if (this.Created && this.adj == null && !this.yf)
+            {
+                base.b(msgMouseWheelDelta);
+                if (this.hv)
+                {
+                    // h is taken from yh, so h / yh below is always 1. Each wheel event moves
+                    // FirstDate by exactly one bottom-tier unit, whatever the notch count.
+                    int h = this.yh;
+                    int direction = 0;
+                    // A negative delta (wheel toward the user) moves later in time. A zero delta
+                    // leaves direction at 0, and FirstDate does not change.
+                    if (msgMouseWheelDelta < 0)
+                    {
+                        direction = 1;
+                    }
+                    else if (msgMouseWheelDelta > 0)
+                    {
+                        direction = -1;
+                    }
+
+                    // Years and months vary in length, so the step is the day count of the unit
+                    // holding yg: 365 or 366 for a year, 28 to 31 for a month.
+                    if (this.BottomTier.Interval == TimeLineInterval.Year)
+                    {
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh);
+                        scrollPositionScalingExposed *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.yg.Year);
+                        this.FirstDate = this.yg.AddDays(scrollPositionScalingExposed);
+                    }
+                    else if (this.BottomTier.Interval == TimeLineInterval.Month)
+                    {
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh);
+                        scrollPositionScalingExposed *= System.DateTime.DaysInMonth(this.yg.Year, this.yg.Month);
+                        this.FirstDate = this.yg.AddDays(scrollPositionScalingExposed);
+                    }
+                    else
+                    {
+                        // Other intervals step by acl seconds; for example, acl 3600 moves one
+                        // hour.
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh * this.acl);
+                        this.FirstDate = this.yg.AddSeconds(scrollPositionScalingExposed);
+                    }
+
+                    // he is resynced to the horizontal bar after the date moves, so a later
+                    // ThumbTrack does not apply the same distance again.
+                    base.m().p();
+                    this.he = base.m().h();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Gets or sets the current vertical scroll position.
+        /// </summary>
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public int VerticalScrollbarPosition
+        {
+			get
+            {
+                if (base.n() != null)
+                {
+                    return base.n().h();
+                }
+                return 0;
+            }
+            set
+            {
+				// Pending rebuilds are flushed first so that the new position refers to current
+				// rows.
+				if (base.n() != null)
+				{
+					try
+					{
+						if (this.ach)
+						{
+							this.r();
+                            this.ach = false;
+						}
+						if (this.acg)
+						{
+							this.L();
+						}
+						if (this.ack || this.acf)
+						{
+							Graphics graphics = this.CreateGraphics();
+							// The layout pass runs with validation on, so a suspended validation
+							// is resumed here. If it throws, the catch below swallows it.
+							if (!this.aci)
+							{
+								this.ResumeTimescaleValidation();
+							}
+
+							this.b(graphics);
+							if (this.acf)
+							{
+								this.c(graphics);
+							}
+
+							graphics.Dispose();
+							graphics = null;
+						}
+					}
+					catch
+					{
+					}
+					// This line is outside the try, so the position is set even if the flush
+					// failed.
+					base.n().e(value);
+				}
+			}
+		}
+        /// <summary>
+        /// Scrolls the control view by the specified amount of rows/steps up.
+        /// </summary>
+        /// <param name="steps">Amount of rows to scroll by. This parameter must be any integer value from zero to any distance value.</param>
+        /// <remarks><h5>Usage</h5>
+        /// This method is "equal" to hitting the scrollbar button that is used for going one row up.
+        /// 
+        /// <h5>See also</h5>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollDown"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollLeft"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollRight"/>
+        /// </remarks>
+        public void ScrollUp(int steps)
+        {
+            // base.n() must not be null here. With a hidden bar the call does nothing, and
+            // negative steps scroll the other way.
+            if (base.n().Visible)
+            {
+                JNSAJ vscrollInternal = base.n();
+                vscrollInternal.e(vscrollInternal.h() - steps);
+            }
+        }
+
+        /// <summary>
+        /// Scrolls the control view by the specified amount of rows/steps down.
+        /// </summary>
+        /// <param name="steps">Amount of rows to scroll by. This parameter must be any integer value from zero to any distance value.</param>
+        /// <remarks><h5>Usage</h5>
+        /// This method is "equal" to hitting the scrollbar button that is used for going one row down.
+        /// 
+        /// <h5>See also</h5>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollUp"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollLeft"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollRight"/>
+        /// </remarks>
+        public void ScrollDown(int steps)
+        {
+            if (base.n().Visible)
+            {
+                JNSAJ vscrollInternal = base.n();
+                vscrollInternal.e(vscrollInternal.h() + steps);
+            }
+        }
+
+
+        /// <summary>
+        /// Scrolls the control view by the specified amount of columns/steps to the right.
+        /// </summary>
+        /// <param name="steps">Amount of columns to scroll by. This parameter must be any integer value from zero to any distance value.</param>
+        /// <remarks><h5>Usage</h5>
+        /// This method is "equal" to hitting the scrollbar button that is used for going one column to the right.
+        /// 
+        /// <h5>See also</h5>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollDown"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollUp"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollLeft"/>
+        /// </remarks>
+        public void ScrollRight(int steps)
+        {
+			if (base.m().Visible)
+			{
+				JNSAJ home = base.m();
+				home.e(home.h() + steps);
+
+				// The ThumbTrack branch of OnHorizontalScroll takes base.m().h() minus he as its
+				// step count, so he is adjusted before the call.
+				this.he -= steps;
+                this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
+			}
+        }
+
+        /// <summary>
+        /// Scrolls the control view by the specified amount of columns/steps to the left.
+        /// </summary>
+        /// <param name="steps">Amount of columns to scroll by. This parameter must be any integer value from zero to any distance value.</param>
+        /// <remarks><h5>Usage</h5>
+        /// This method is "equal" to hitting the scrollbar button that is used for going one column to the left.
+        /// 
+        /// <h5>See also</h5>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollDown"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollUp"/>
+        /// <seealso cref="N:Janus.Windows.TimeLine.TimeLine.ScrollRight"/>
+        /// </remarks>
+        public void ScrollLeft(int steps)
+        {
+			if (base.m().Visible)
+			{
+				JNSAJ home = base.m();
+				home.e(home.h() - steps);
+
+				this.he += steps;
+                this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
+			}
+        }
+
+		/// <exclude/>
+		protected override void OnScrollBarScroll(int scrollCode)
+		{
+			try
+			{
+				if (!this.ac())
+				{
+					switch (scrollCode)
+					{
+						// When ac() is false, codes 7, 8 and 12 put the horizontal bar back to he.
+						// Any other code puts the vertical bar back to aeo's row, or to 0 when
+						// there is no aeo.
+						case 7:
+						case 8:
+						case 12:
+	                        {
+	                            base.m().f(this.he);
+	                            return;
+	                        }
+					}
+	                int row = 0;
+
+	                if (this.aeo != null)
+	                {	// It could be the TimeLine non-virtaully scrollable, hence no vscrollbar to get from.
+	                    row = this.aeo.b();
+	                }
+
+	                base.n().f(row);
+					return;
+				}
+
+				if (scrollCode > 6)
+				{
+					switch (scrollCode)
+					{
+						case 7:
+						{
+							// At either end of the range (e() or n()), xa is moved one d() inward
+							// and o() is applied before he is resynced.
+							if (base.m().h() == base.m().e())
+							{
+								base.m().xa = base.m().e() + base.m().d();
+								base.m().o();
+							}
+							if (base.m().h() == base.m().n())
+							{
+								base.m().xa = base.m().n() - base.m().d();
+								base.m().o();
+							}
+							this.he = base.m().h();
+							return;
+						}
+					}
+					return;
+				}
+
+				if (this.aeo != null)
+				{
+					// offset is computed from the old aeo before aeo moves to the new row. Rows
+					// are RowHeight − 1 pixels apart: going from row 10 to row 7 with RowHeight 20
+					// gives 3 × 19 = 57 pixels down.
+					int offset = (this.aeo.b() - base.n().h()) * (this.RowHeight - 1);
+					// aap is indexed by row, so it needs an entry for every vertical position.
+					this.aeo = (JNSQ)this.aap[base.n().h()];
+					if (this.adk != null)
+					{
+						// adk moves in both branches. It is hidden only when its new top lies
+						// below the client bottom or above base.h().
+						if (this.adk.Top + offset > this.ClientRectangle.Bottom || this.adk.Top + offset < base.h())
+						{
+							this.adk.Visible = false;
+							this.adk.Top += offset;
+						}
+						else
+						{
+							this.adk.Top += offset;
+							this.adk.Visible = true;
+						}
+					}
+					if (this.abv != null)
+					{
+						foreach (TimeLineItem item in this.abv)
+						{
+							// Cached item rectangles shift by the same offset, so they keep
+							// matching the rows without a new layout pass.
+							item.akf.Y += offset;
+						}
+					}
+					this.Invalidate();
+				}
+			}
+			catch (Exception ex)
+			{
+				// Errors during scrolling are shown in a message box instead of being thrown.
+				MessageBox.Show(ex.ToString());
+			}
+		}
+		
+		/// <exclude/>
+		protected internal override void OnScrollFindNext(EventArgs e)
+		{
+			// The last abf entry with a group row is used. The loop stops early at one whose
+			// a().a().a().a() is null.
+			TimeLineGroupRow groupRow = null;
+			for (int i = this.abf.Count - 1; i >= 0; i--)
+			{
+				if (this.abf[i].GroupRow != null)
+				{
+					groupRow = this.abf[i].GroupRow;
+					if (groupRow.a().a().a().a() == null)
+					{
+						break;
+					}
+				}
+			}
+
+			JNSY items = null;
+			JNSX currentItem = null;
+			JNSX nextItem = null;
+			if (groupRow != null)
+			{
+				// When that chain ends in null, the node's own children are searched. Otherwise
+				// aaq is searched for entries where a(currentItem) is true.
+				if (groupRow.a().a().a().a() == null)
+				{
+					items = groupRow.a().a().a();
+				}
+				else
+				{
+					currentItem = groupRow.a().a();
+					items = this.aaq;
+				}
+			}
+			else
+			{
+				currentItem = this.aai;
+				items = this.aaq;
+			}
+
+			if (items != null)
+			{
+				foreach (JNSX item in items)
+				{
+					// With no currentItem, the loop stops after the first match, so the first
+					// qualifying entry in list order wins. With a currentItem, it stops at the
+					// first non-matching entry after a match, so only one contiguous run is
+					// searched.
+					bool isCurrentItemParent = true;
+
+					if (currentItem == null)
+					{
+						isCurrentItemParent = true;
+						if (nextItem != null)
+						{
+							break;
+						}
+					}
+					else if (item.a(currentItem))
+					{
+						isCurrentItemParent = true;
+					}
+					else if (nextItem != null)
+					{
+						break;
+					}
+					else
+					{
+						isCurrentItemParent = false;
+					}
+
+					if (isCurrentItemParent)
+					{
+						// The earliest start at or after ace is picked. On equal starts, the first
+						// one seen is kept.
+						if (this.ace <= item.a().StartTime)
+						{
+							if (nextItem == null || nextItem.a().StartTime > item.a().StartTime)
+							{
+								nextItem = item;
+							}
+						}
+					}
+				}
+
+				if (nextItem != null)
+				{
+                    this.EnsureVisible(nextItem.a());
+				}
+			}
+		}
+
+		/// <summary>
+		/// Walks backward and picks the latest start at or before dateVisibleFirst. Unlike
+		/// FindNextItem, there is no aai fallback, so without a search area all of aaq is searched.
+		/// </summary>
+		private void FindPreviousItem(JNSQ searchArea, System.DateTime dateVisibleFirst, int firstIndex, int lastIndex)
+		{
+			JNSY items = null;
+			JNSX currentItem = null;
+			JNSX nextItem = null;
+
+			if (searchArea != null && searchArea.a() != null)
+			{
+				if (searchArea.a().a().a() == null)
+				{
+					items = searchArea.a().a();
+				}
+				else
+				{
+					currentItem = searchArea.a();
+					items = this.aaq;
+				}
+			}
+			else
+			{
+				items = this.aaq;
+			}
+
+			if (items != null)
+			{
+				for (int i = items.Count - 1; i >= 0; i--)
+				{
+					bool isCurrentItemParent = true;
+					JNSX item = items.c(i);
+
+					if (currentItem == null)
+					{
+						isCurrentItemParent = true;
+						if (nextItem != null)
+						{
+							break;
+						}
+					}
+					else if (item.a(currentItem))
+					{
+						isCurrentItemParent = true;
+					}
+					else if (nextItem != null)
+					{
+						break;
+					}
+					else
+					{
+						isCurrentItemParent = false;
+					}
+
+					if (isCurrentItemParent)
+					{
+						TimeLineItem itemTemp = item.a();
+						if (dateVisibleFirst >= itemTemp.StartTime)
+						{
+							// An item starting exactly at dateVisibleFirst is skipped if it is the
+							// firstIndex item or its d() is at or past lastIndex.
+							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() >= lastIndex)))
+							{
+								if (nextItem == null || nextItem.a().StartTime < itemTemp.StartTime)
+								{
+									nextItem = item;
+								}
+							}
+						}
+					}
+				}
+
+				if (nextItem != null)
+				{
+					this.adn = nextItem.a();
+					this.q(this.adn);
+					this.ScrollIntoView(nextItem);
+					// Update processes the pending paint before akf's location is read for the
+					// area lookup.
+					this.Update();
+					this.adm = this.GetAreaAt((int)this.adn.akf.Location.X, (int)this.adn.akf.Location.Y);
+				}
+				else
+				{
+					// When nothing is found, the area from g() is used instead.
+					this.adn = null;
+					this.adm = this.g();
+					if (this.adm != null)
+					{
+						this.b(this.adm);
+						this.ScrollIntoView(this.adm.a());
+					}
+				}
+			}
+		}
+
+		private void FindNextItem(JNSQ searchArea, System.DateTime dateVisibleLast, int firstIndex, int lastIndex)
+		{
+			JNSY items = null;
+			JNSX currentItem = null;
+			JNSX nextItem = null;
+
+			if (searchArea != null && searchArea.a() != null)
+			{
+				if (searchArea.a().a().a() == null)
+				{
+					items = searchArea.a().a();
+				}
+				else
+				{
+					currentItem = searchArea.a();
+					items = this.aaq;
+				}
+			}
+			else
+			{
+				currentItem = this.aai;
+				items = this.aaq;
+			}
+
+			if (items != null)
+			{
+				foreach (JNSX item in items)
+				{
+					bool isCurrentItemParent = true;
+
+					if (currentItem == null)
+					{
+						isCurrentItemParent = true;
+						if (nextItem != null)
+						{
+							break;
+						}
+					}
+					else if (item.a(currentItem))
+					{
+						isCurrentItemParent = true;
+					}
+					else if (nextItem != null)
+					{
+						break;
+					}
+					else
+					{
+						isCurrentItemParent = false;
+					}
+
+					if (isCurrentItemParent)
+					{
+						TimeLineItem itemTemp = item.a();
+						if (dateVisibleLast <= itemTemp.StartTime)
+						{
+							// Same tie rule as FindPreviousItem, but with d() at or before
+							// lastIndex.
+							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() <= lastIndex)))
+							{
+								if (nextItem == null || nextItem.a().StartTime > itemTemp.StartTime)
+								{
+									nextItem = item;
+								}
+							}
+						}
+					}
+				}
+
+				if (nextItem != null)
+				{
+					this.adn = nextItem.a();
+					this.q(this.adn);
+					this.EnsureVisible(this.adn);
+					this.Update();
+					this.adm = this.GetAreaAt((int)this.adn.akf.Location.X, (int)this.adn.akf.Location.Y);
+				}
+				else
+				{
+					if (firstIndex == -1)
+					{
+						// With firstIndex -1 and nothing ahead, the search turns backward from
+						// dateVisibleLast. FindPreviousItem never calls back here, so this cannot
+						// loop.
+						this.FindPreviousItem(searchArea, dateVisibleLast, firstIndex, lastIndex);
+					}
+					else
+					{
+						this.adn = null;
+						this.adm = this.g();
+						if (this.adm != null)
+						{
+							this.b(this.adm);
+							this.ScrollIntoView(this.adm.a());
+						}
+					}
+				}
+			}
+		}
+
+		/// <summary>
+		/// Scrolls the control view such that the specified timeline item is visible.
+		/// </summary>
+		/// <remarks>
+		/// This procedure is responsible in updating the FirstDate property to ensure, that the specified timeline item is visible.
+		/// </remarks>
+		public void EnsureVisible(TimeLineItem item)
+		{
+			this.ac();
+			if (item == null)
+			{
+				return;
+			}
+
+			// Rows are built first, because the search below starts from aai.
+			if (this.aai == null)
+			{
+				this.r();
+				this.ach = false;
+			}
+			// A pending layout is forced now with a temporary Graphics so row positions are
+			// current before scrolling. Errors are ignored.
+			if (this.ack && this.Created)
+			{
+				try
+				{
+					if (!this.aci)
+					{
+						this.ResumeTimescaleValidation();
+					}
+					Graphics g = CreateGraphics();
+					this.b(g);
+					if (this.acf)
+					{
+						this.c(g);
+					}
+					g.Dispose();
+					g = null;
+				}
+				catch  
+				{
+				}
+			}
+
+			JNSX itemResult = null;
+			itemResult = this.FindItemNode(this.aai.a(), item);
+			if (itemResult != null)
+			{
+				this.ScrollIntoView(itemResult);
+			}
+		}
+
+		/// <summary>
+		/// Depth-first: a node with children is only searched through and is never matched itself.
+		/// The object casts compare references and bypass any == overload.
+		/// </summary>
+		private JNSX FindItemNode(JNSY itemsFrom, TimeLineItem item)
+		{
+			foreach (JNSX itemCurrent in itemsFrom)
+			{
+				if (itemCurrent.a() != null)
+				{
+					JNSX itemResult = this.FindItemNode(itemCurrent.a(), item);
+					if (itemResult == null)
+					{
+						continue;
+					}
+					return itemResult;
+				}
+				if ((object)itemCurrent.a() == (object)item)
+				{
+					return itemCurrent;
+				}
+			}
+			return null;
+		}
+
+		/// <summary>
+		/// Scrolls the control view such that the specified date is visible.
+		/// </summary>
+		/// <remarks>
+		/// This procedure is responsible in updating the FirstDate property to ensure, that the specified date is visible.
+		/// </remarks>
+		public void EnsureVisible(System.DateTime date)
+		{
+			this.ac();
+			int secondsForRowSwitch = 0;
+			if (this.yz.Count > 0)
+			{
+				// The leading group columns, ael pixels each, are converted to seconds through yh
+				// and acl, plus one second. Example: 3 groups, ael 20, yh 40 and acl 3600 give 40
+				// / 40 × 3600 + 1 = 3601 seconds.
+				secondsForRowSwitch = (int)((float)(this.ael * (this.yz.Count - 1)) / (float)this.yh * this.acl) + 1;
+				if (this.zd)
+				{
+					secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+				}
+			}
+
+			System.DateTime dt = date;
+
+			this.f(ClientRectangle.Left);
+
+			dt = dt.AddSeconds(-secondsForRowSwitch);
+			if (dt > DateTime.MinValue)
+			{
+				this.FirstDate = dt;
+			}
+			else
+			{
+				// If the shifted date is not above DateTime.MinValue, abt is used instead.
+				this.FirstDate = this.abt;
+			}
+		}
+
+		private void ScrollIntoView(JNSX itemUtilizer)
+		{
+			if (itemUtilizer.a() == null)
+			{
+				return;
+			}
+			bool changeHandled = false;
+			JNSX currentUtilizingItem;
+			// Every collapsed ancestor is expanded. t(), H() and Invalidate run once, and only if
+			// something was expanded.
+			for (currentUtilizingItem = itemUtilizer.a(); currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.a())
+			{
+				if (!currentUtilizingItem.a())
+				{
+					currentUtilizingItem.a(true);
+					changeHandled = true;
+				}
+			}
+			if (changeHandled)
+			{
+				this.t();
+				this.H();
+                this.Invalidate();
+			}
+
+			// Scrolls the shortest distance that shows the row. At position 10 with 5 rows visible
+			// (10 to 14), row 17 sets the position to 17 + 1 − 5 = 13.
+			int itemRow = itemUtilizer.a().b() + itemUtilizer.a().d();
+			if (base.n().h() + base.n().d() < itemRow + 1)
+			{
+				base.n().e(itemRow + 1 - base.n().d());
+			}
+			else if (base.n().h() > itemRow)
+			{
+				base.n().e(itemRow);
+			}
+
+			int secondsForRowSwitch = 0;
+			// The offset uses the item's own group depth rather than all of yz. At depth 0, only
+			// zb counts, and only when ShowLastGroupAsRowHeader is on.
+			if (itemUtilizer.a().a() > 0)
+			{
+				secondsForRowSwitch = (int)((float)(this.ael * itemUtilizer.a().a()) / (float)this.yh * this.acl) + 1;
+				if (this.zd)
+				{
+					secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+				}
+			}
+			else if (this.yz.Count > 0 && this.ShowLastGroupAsRowHeader)
+			{
+				secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+			}
+			System.DateTime dateUtilizerStart = itemUtilizer.a().StartTime;
+			if (dateUtilizerStart > DateTime.MinValue)
+			{
+				this.FirstDate = dateUtilizerStart.AddSeconds(-secondsForRowSwitch);
+			}
+			else
+			{
+				this.FirstDate = this.abt;
+			}
+			this.o(itemUtilizer.a());
+		}
+
+		/// <exclude/>
+		protected internal override void OnScrollFindPrevious(EventArgs e)
+		{
+			// Find the item from where to start.
+			TimeLineGroupRow groupRow = null;
+			for (int i = this.abf.Count - 1; i >= 0; i--)
+			{
+				if (this.abf[i].GroupRow != null)
+				{
+					groupRow = this.abf[i].GroupRow;
+					if (groupRow.a().a().a().a() == null)
+					{
+						break;
+					}
+				}
+			}
+
+			// Find the item from where to search.
+			JNSY items = null;
+			JNSX currentItem = null;
+			JNSX nextItem = null;
+			if (groupRow != null)
+			{
+				if (groupRow.a().a().a().a() == null)
+				{
+					items = groupRow.a().a().a();
+				}
+				else
+				{
+					currentItem = groupRow.a().a();
+					items = this.aaq;
+				}
+			}
+			else
+			{
+				items = this.aaq;
+			}
+
+			if (items != null)
+			{
+				for (int i = items.Count - 1; i >= 0; i--)
+				{
+					bool isCurrentItemParent = true;
+					JNSX item = items.c(i);
+
+					if (currentItem == null)
+					{
+						isCurrentItemParent = true;
+						if (nextItem != null)
+						{
+							break;
+						}
+					}
+					else if (item.a(currentItem))
+					{
+						isCurrentItemParent = true;
+					}
+					else if (nextItem != null)
+					{
+						break;
+					}
+					else
+					{
+						isCurrentItemParent = false;
+					}
+
+					if (isCurrentItemParent)
+					{
+						// The comparison is strict, so an item starting exactly at yg is not
+						// picked. The latest earlier start wins.
+						if (this.yg > item.a().StartTime)
+						{
+							if (nextItem == null || nextItem.a().StartTime < item.a().StartTime)
+							{
+								nextItem = item;
+							}
+						}
+					}
+				}
+
+				if (nextItem != null)
+				{
+					this.ScrollIntoView(nextItem);
+				}
+			}
+		}
+
+		/// <exclude/>
+		protected internal override void OnHorizontalScroll(ScrollEventType eventType)
+		{
+			// pscap is the pixel distance per factor step: a whole column (yh) for button and page
+			// moves, 8 pixels for ThumbTrack. ThumbPosition and EndScroll keep factor 0 and only
+			// re-clamp.
+			int factor = 0;
+			int pscap = 0;
+			System.DateTime dateScrolled = FirstDate;
+			switch (eventType)
+			{
+				case ScrollEventType.SmallDecrement:
+					factor = -1;
+					pscap = this.yh;
+					break;
+				case ScrollEventType.SmallIncrement:
+					factor = 1;
+					pscap = this.yh;
+					break;
+				case ScrollEventType.LargeDecrement:
+					// Integer division drops any remainder, so 200 / 40 gives 5 and 230 / 40 also
+					// gives 5.
+					factor = -base.m().d() / base.m().f();
+					pscap = this.yh;
+					break;
+				case ScrollEventType.LargeIncrement:
+					factor = (base.m().d() / base.m().f());
+					pscap = this.yh;
+					break;
+				case ScrollEventType.ThumbPosition:
+					pscap = this.yh;
+					break;
+				case ScrollEventType.EndScroll:
+					pscap = this.yh;
+					break;
+				case ScrollEventType.ThumbTrack:
+					factor = base.m().h() - this.he;
+					pscap = 8;
+					break;
+			}
+			if (this.BottomTier.Interval == TimeLineInterval.Year)
+			{
+				// Whole-column moves use AddYears or AddMonths, which keep calendar lengths.
+				// Partial moves go through the day count of yg's year or month. If yh divides 8,
+				// ThumbTrack also takes the whole-column path.
+				if (pscap % this.yh == 0)
+				{
+					int resultingFactor = factor * pscap / this.yh;
+					dateScrolled = this.yg.AddYears(resultingFactor * this.BottomTier.Count);
+				}
+				else
+				{
+					float resultingFactor = factor * ((float)pscap / (float)this.yh);
+					resultingFactor *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.yg.Year);
+					this.he = base.m().h();
+					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
+				}
+			}
+			else if (this.BottomTier.Interval == TimeLineInterval.Month)
+			{
+				if (pscap % this.yh == 0)
+				{
+					int resultingFactor = factor * pscap / this.yh;
+					dateScrolled = this.yg.AddMonths(resultingFactor * this.BottomTier.Count);
+				}
+				else
+				{
+					// Example: factor 5, pscap 8, yh 40 and a 30-day month give 5 × 0.2 × 30 = 30
+					// days, times BottomTier.Count.
+					float resultingFactor = factor * ((float)pscap / (float)this.yh);
+					resultingFactor *= System.DateTime.DaysInMonth(this.yg.Year, this.yg.Month);
+					this.he = base.m().h();
+					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
+				}
+			}
+			else
+			{
+				// Example: factor 3, pscap 8, yh 40 and acl 3600 give 2160 seconds. Ceiling rounds
+				// partial seconds toward the later date.
+				float resultingFactor = factor * ((float)pscap / (float)this.yh * this.acl);
+				dateScrolled = this.yg.AddSeconds((int)Math.Ceiling(resultingFactor));
+				// he is resynced only when the date actually moved, so tiny drags add up until
+				// they amount to a second.
+				if (dateScrolled != this.FirstDate)
+				{
+					this.he = base.m().h();
+				}
+			}
+
+			if (dateScrolled < this.MinDate)
+			{
+				dateScrolled = this.MinDate;
+			}
+
+			System.DateTime dateCalculateFirstDate;
+			dateCalculateFirstDate = this.LastDate;
+			// The visible span LastDate − FirstDate is kept. If the new end would pass MaxDate,
+			// the start is pulled back so the end sits on MaxDate. This runs after the MinDate
+			// clamp, so MaxDate wins when the span does not fit.
+			if (dateScrolled.Add(dateCalculateFirstDate.Subtract(FirstDate)) > this.MaxDate)
+			{
+				dateCalculateFirstDate = this.MaxDate;
+				dateScrolled = dateCalculateFirstDate.Subtract(this.LastDate.Subtract(FirstDate));
+			}
+			FirstDate = dateScrolled;
+		}
+
+		#endregion
+
+		#region Internal methods
+
+		internal bool IsThemed
+		{
+			get
+			{
+				return this.acm;
+			}
+			set
+			{
+				// Only a real change repaints and calls base.i().
+				if (this.acm != value)
+				{
+					this.acm = value;
+					base.Invalidate();
+					base.i();
+				}
+			}
+		}
+
+		/// <exclude/>
+		protected override void OnPaintBackground(PaintEventArgs e)
+		{
+		}
+
+		/// <summary>
+		/// Without a themed border, a new Pen is returned on each call, and the caller owns and
+		/// disposes it.
+		/// </summary>
+		internal Pen GetBorderPen()
+		{
+			// If nothing is assigned as an outline color, we want to try to override that value 
+			// and set it based on visual style.
+			if (this.b(ThemedArea.Border))
+			{
+				if (this.acp == null)
+				{
+					// Resource names are resolved against TimeLine's namespace and are
+					// case-sensitive. Magenta pixels become transparent.
+					Bitmap bitmapPen = new Bitmap(typeof(TimeLine), "Office2003TimeLine.bmp");
+					Bitmap bitmapPenNoFocusRectangle = new Bitmap(typeof(TimeLine), "Office2003TimeLineNoFocusRectangle.bmp");
+					if (bitmapPen != null)
+					{
+						bitmapPen.MakeTransparent(Color.Magenta);
+					}
+					if (bitmapPenNoFocusRectangle != null)
+					{
+						bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
+					}
+					this.acp = new JNSU(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+				}
+				return this.acp.a(this.a(ThemedArea.Border));
+			}
+			else
+			{
+				return new Pen(System.Drawing.SystemColors.ControlDarkDark);
+			}
+		}
+
+		#endregion
+
+		#region Event handlers
+
+		/// <exclude/>
+		protected override void OnPaint(PaintEventArgs e)
+		{
+			try
+			{
+				// acp is built here and released by ReleaseThemeResources at the end of each
+				// completed paint, so it is rebuilt on every paint.
+				if ((this.ThemedAreas != ThemedArea.None) && JNSV.a(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003))
+				{
+					this.IsThemed = true;
+					// The strings used for GetManifestResourceStream are CaseSensitive!
+					if (this.acp == null)
+					{
+						Bitmap bitmapPen = new Bitmap(typeof(TimeLine), "Office2003TimeLine.bmp");
+						Bitmap bitmapPenNoFocusRectangle = new Bitmap(typeof(TimeLine), "Office2003TimeLineNoFocusRectangle.bmp");
+						if (bitmapPen != null)
+						{
+							bitmapPen.MakeTransparent(Color.Magenta);
+						}
+						if (bitmapPenNoFocusRectangle != null)
+						{
+							bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
+						}
+						this.acp = new JNSU(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+					}
+				}
+				else
+				{
+					this.IsThemed = false;
+				}
+
+				// Pending work runs in this order: layout b, then r, L, s and the item pass c, all
+				// before any drawing.
+				if (this.ack)
+				{
+					if (!this.aci)
+					{
+						this.ResumeTimescaleValidation();
+					}
+
+					this.b(e.Graphics);
+				}
+
+				if (this.ach)
+				{
+					this.r();
+					this.ach = false;
+				}
+				if (this.acg)
+				{
+					this.L();
+				}
+				if (this.aak)
+				{
+					this.s();
+					this.aak = false;
+				}
+				if (this.acf)
+				{
+					this.c(e.Graphics);
+				}
+
+				// Draw the background image first.
+				this.a(e.Graphics, this.ClientRectangle, this.BackgroundImage, e.ClipRectangle, this.yg, this.yh, (int)this.abr);
+
+				StringFormat trimFormat = new StringFormat();
+				trimFormat.FormatFlags = trimFormat.FormatFlags | StringFormatFlags.NoWrap;
+				trimFormat.FormatFlags = trimFormat.FormatFlags | StringFormatFlags.FitBlackBox;
+				trimFormat.LineAlignment = StringAlignment.Center;
+				trimFormat.Trimming = StringTrimming.EllipsisCharacter;
+
+				Rectangle client = this.ClientRectangle;
+				// The header strip is base.h() + 1 pixels high, and the tier scales are clipped to
+				// it.
+				client.Height = base.h() + 1;
+
+				if (this.GridLines != GridLines.None)
+				{
+					// Draw the grid.
+					this.a(e.Graphics, this.ClientRectangle);
+				}
+				// Draw the elements of the TimeLine.
+				this.a(e.Graphics, e.ClipRectangle, trimFormat);
+				Region original = e.Graphics.Clip;
+				Region clientHeaderAreaChecked = new Region(new Rectangle(client.Left, client.Top, client.Width, client.Height + 1));
+				e.Graphics.Clip = clientHeaderAreaChecked;
+				bool isFaded;
+
+				if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
+				{
+					isFaded = this.aff;
+					if (isFaded)
+					{
+						// The top tier is drawn unfaded when the middle tier is months, weeks or
+						// days.
+						if (this.MiddleTier.Interval == TimeLineInterval.Month || this.MiddleTier.Interval == TimeLineInterval.Week || this.MiddleTier.Interval == TimeLineInterval.Day)
+						{
+							isFaded = false;
+						}
+					}
+					this.a(e.Graphics, this.TopTier, this.yg, this.TopTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
+				}
+				if (this.TimescaleTiers != TimescaleTiers.NoTier)
+				{
+					isFaded = this.aff;
+					// The middle tier is unfaded when the bottom tier is weeks. Its last argument
+					// is true only in two-tier mode.
+					if (isFaded && this.BottomTier.Interval == TimeLineInterval.Week)
+					{
+						isFaded = false;
+					}
+					this.a(e.Graphics, this.MiddleTier, this.yg, this.MiddleTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.aef == TimescaleTiers.TwoTiers);
+					if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
+					{
+						e.Graphics.DrawLine(SystemPens.ControlLightLight, this.MiddleTier.a().Left, this.MiddleTier.a().Top, this.MiddleTier.a().Right, this.MiddleTier.a().Top);
+					}
+				}
+				this.a(e.Graphics, this.yg, this.BottomTier.a(), this.abr, this.yh, e.ClipRectangle, this.BottomTier.b());
+
+				clientHeaderAreaChecked.Dispose();
+				clientHeaderAreaChecked = null;
+
+				// The body is clipped to start right of the group columns. With 3 groups, ael 20
+				// and left 0, that is 2 × 20 + 0 + 1 = 41, plus RowHeaderWidth when the last group
+				// is shown as a row header.
+				int clientLeftJumpAhead = (this.yz.Count - 1) * this.ael + client.Left + 1;
+				if (this.ShowLastGroupAsRowHeader && this.yz.Count > 0)
+				{
+					clientLeftJumpAhead = clientLeftJumpAhead + this.RowHeaderWidth;
+				}
+
+				clientHeaderAreaChecked = new Region(new Rectangle(clientLeftJumpAhead, base.h() + client.Top + 1, this.ClientRectangle.Width - clientLeftJumpAhead, this.ClientRectangle.Height - base.h()));
+				e.Graphics.Clip = clientHeaderAreaChecked;
+				this.a(e.Graphics, trimFormat, e.ClipRectangle);
+
+				clientHeaderAreaChecked.Dispose();
+				clientHeaderAreaChecked = null;
+
+				e.Graphics.Clip = original;
+
+				trimFormat.Dispose();
+				trimFormat = null;
+
+				// The border is drawn last so nothing covers it, and theme resources are released
+				// right after.
+				base.a(e.Graphics, base.a(), this.acp, base.j());
+				this.ReleaseThemeResources();
+
+				base.OnPaint(e);
+			}
+			catch
+			{
+			}
+		}
+
+		/// <summary>
+		/// Releases the resources used for themed drawing.
+		/// </summary>
+		private void ReleaseThemeResources()
+		{
+			// Fields are nulled after disposal, so the next paint or GetBorderPen call creates
+			// them again.
+			if (this.acp != null)
+			{
+				this.acp.apt();
+				this.acp = null;
+			}
+
+			if (this.aer != null)
+			{
+				this.aer.Dispose();
+				this.aer = null;
+			}
+
+			if (this.aet != null)
+			{
+				this.aet.Dispose();
+				this.aet = null;
+			}
+
+			if (this.aes != null)
+			{
+				this.aes.Dispose();
+				this.aes = null;
+			}
+
+			if (this.aeu != null)
+			{
+				this.aeu.Dispose();
+				this.aeu = null;
+			}
+
+			this.hs.m();
+		}
+
+		/// <exclude/>
+		protected override void OnClientResize()
+		{
+			// ac() runs before the items are invalidated for the new size.
+			this.ac();
+            
+            this.InvalidateItems();
+            
+        }
+		#endregion
+
+		#region Enhanced methods that returns the group of items in a specified point
+
+		/// <summary>
+		/// Gets the group row located at the current mouse position.
+		/// </summary>
+		/// <returns>The <see cref="N:Janus.Windows.TimeLine.TimeLineGroupRow"/> located at the current mouse position,
+		/// if any; <b>null</b> otherwise.</returns>
+		public TimeLineGroupRow GetGroupRowAt()
+		{
+			// Cursor.Position is in screen coordinates, so it is converted to client coordinates
+			// first.
+			Point pt = this.PointToClient(Cursor.Position);
+			return this.GetGroupRowAt(pt);
+		}
+
+		/// <summary>
+		/// Gets the group row located at the specified point.
+		/// </summary>
+		/// <returns>The <see cref="N:Janus.Windows.TimeLine.TimeLineGroupRow"/> located at the specified point,
+		/// if any; <b>null</b> otherwise.</returns>
+		public TimeLineGroupRow GetGroupRowAt(Point pt)
+		{
+			return this.GetGroupRowAt(pt.X, pt.Y);
+		}
+
+		/// <summary>
+		/// Gets the group row located at the specified point.
+		/// </summary>
+		/// <returns>The <see cref="N:Janus.Windows.TimeLine.TimeLineGroupRow"/> located at the specified point,
+		/// if any; <b>null</b> otherwise.</returns>
+		public TimeLineGroupRow GetGroupRowAt(int x, int y)
+		{
+			try
+			{
+				JNSQ areaResult = this.GetAreaAt(x, y);
+				if (areaResult != null && areaResult.a() != RowType.None)
+				{
+					if (areaResult.a() == RowType.Group)
+					{
+						return this.a(areaResult.a().b(), areaResult.c(), areaResult.a());
+					}
+					else
+					{
+						// For a non-group row, the walk goes up through a() until it finds a group
+						// row. If none is found, or any exception occurs, the result is null.
+						areaResult = areaResult.a();
+						while (areaResult != null)
+						{
+							if (areaResult.a() == RowType.Group)
+							{
+								return this.a(areaResult.a().b(), areaResult.c(), areaResult.a());
+							}
+							areaResult = areaResult.a();
+						}
+					}
+				}
+				return null;
+			}
+			catch
+			{
+				return null;
+			}
+		}
+
+		private JNSQ GetAreaAt(Point pt)
+		{
+			return this.GetAreaAt(pt.X, pt.Y);
+		}
+
+		private JNSQ GetAreaAt(int x, int y)
+		{
+			JNSQ areaResult = null;
+			if (this.aap != null)
+			{
+				foreach (JNSQ area in this.aap)
+				{
+					// When areas overlap, the first one in aap that contains the point wins. A
+					// null aap or no hit gives null.
+					if (area.a().Contains(x, y))
+					{
+						areaResult = area;
+						break;
+					}
+				}
+			}
+
+			return areaResult;
+		}
+
+		private JNSQ GetAreaByIndex(int searchTag)
+		{
+			JNSQ areaResult = null;
+			if (this.aap != null)
+			{
+				foreach (JNSQ area in this.aap)
+				{
+					// Returns the first area whose b() equals searchTag, or null when none does.
+					if (area.b() == searchTag)
+					{
+						areaResult = area;
+						break;
+					}
+				}
+			}
+
+			return areaResult;
+		}
+
+		/// <summary>
+		/// Gets the area located at the current mouse position.
+		/// </summary>
+		/// <returns>The <see cref="N:Janus.Windows.TimeLine.TimeLineArea"/> enumeration representing the area located at the current mouse position.</returns>
+		public TimeLineArea HitTest()
+		{
+			Point pt = Cursor.Position;
+			pt = this.PointToClient(pt);
+			return this.HitTest(pt.X, pt.Y);
+		}
+
+		/// <summary>
+		/// Gets the area located at the specified point.
+		/// </summary>
+		/// <returns>The <see cref="N:Janus.Windows.TimeLine.TimeLineArea"/> enumeration representing the area located at the specified point.</returns>
+		public TimeLineArea HitTest(Point pt)
+		{
+			return this.HitTest(pt.X, pt.Y);
+		}
+
+
+		#endregion
+
+
+	}
+}

@@ -1,0 +1,1304 @@
+using System;
+using System.Data;
+using System.Globalization;
+using System.Collections;
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using System.Security;
+using System.Security.Permissions;
+using System.Windows.Forms;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.Xml.Serialization;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+using Janus.Windows.TimeLine;
+using Janus.Windows.TimeLine.Design;
+using Janus.Windows.TimeLine.Internal;
+using System.Runtime.CompilerServices;
+
+namespace Janus.Windows.TimeLine
+{
+	public partial class TimeLine : ScrollableBase, IJanusXmlLayoutsSupport, ISupportInitialize
+    {
+		#region Internal
+
+        /// <include file="doc.xml" path="doc/HitTest/method[1]/*" />
+        /// <param name="x">The target x-coordinate, in scroll client coordinates.</param>
+        /// <param name="y">The target y-coordinate, in scroll client coordinates.</param>
+        public TimeLineArea HitTest(int x, int y)
+        {
+            // Order matters: tier headers win over items and items win over rows. A point in the
+            // client that hits no row reports GroupIndent.
+            if (this.ClientRectangle.Contains(x, y))
+            {
+                if (MiddleTier.Rectangle.Contains(x, y))
+                {
+                    return TimeLineArea.MiddleTier;
+                }
+                if (BottomTier.Rectangle.Contains(x, y))
+                {
+                    return TimeLineArea.BottomTier;
+                }
+                if (TopTier.Rectangle.Contains(x, y))
+                {
+                    return TimeLineArea.TopTier;
+                }
+                if (this.GetItemAt(x, y) != null)
+                {
+                    return TimeLineArea.TimeLineItem;
+                }
+
+                if (this.m_rows != null)
+                {
+                    foreach (TimeLineRow row in this.m_rows)
+                    {
+                        if (row.Bounds.Contains(x, y))
+                        {
+                            if (row.RowType == RowType.Group)
+                            {
+                                if (row.ExpandFishbowl.Contains(x, y))
+                                {
+                                    return TimeLineArea.ExpandBox;
+                                }
+                                else
+                                {
+                                    return TimeLineArea.GroupRow;
+                                }
+                            }
+                            else
+                            {
+                                if (row.GroupRow != null)
+                                {
+                                    if (row.ExpandFishbowl.Contains(x, y))
+                                    {
+                                        return TimeLineArea.ExpandBox;
+                                    }
+                                    // The row header sits to the right of the group indent for
+                                    // this row's level.
+                                    int left = (int)(this.ClientRectangle.Left + GroupIndent * row.Level);
+                                    if ((x > left) && (x < left + RowHeaderWidth))
+                                    {
+                                        return TimeLineArea.RowHeader;
+                                    }
+                                }
+                                return TimeLineArea.Background;
+                            }
+                        }
+                    }
+                }
+
+                return TimeLineArea.GroupIndent;
+            }
+            else
+            {
+                return TimeLineArea.None;
+            }
+        }
+
+        #endregion
+
+
+		#region Move Methods
+		public void MoveFirst()
+		{
+			DateTime startTime = DateTime.MaxValue;
+			TimeLineItem item = null;
+			foreach (TimeLineItem timeLineItem in Items)
+			{
+				// Strict < keeps the first item in Items order when several share the earliest
+				// start.
+				if (timeLineItem.StartTime < startTime)
+				{
+					startTime = timeLineItem.StartTime;
+					item = timeLineItem;
+				}
+			}
+			// Called even when Items is empty; CurrentItem is then left unchanged.
+			InitScrollEvent(FocusZone.Items);
+			if (item != null)
+				CurrentItem = item;
+		}
+		
+		
+		public void MoveLast()
+		{
+			DateTime startTime = DateTime.MinValue;
+			TimeLineItem item = null;
+			foreach (TimeLineItem timeLineItem in Items)
+			{
+				if (timeLineItem.StartTime > startTime)
+				{
+					startTime = timeLineItem.StartTime;
+					item = timeLineItem;
+				}
+			}
+			InitScrollEvent(FocusZone.Items);
+			if (item != null)
+				CurrentItem = item;
+		}
+		
+		public void MovePrevious()
+		{
+			if (CurrentItem != null)
+				MovePrevious(CurrentItem);
+		}
+
+		public void MovePrevious(TimeLineItem item)
+		{
+			if (item == null) throw new ArgumentNullException();
+			DateTime startTime = item.StartTime;
+			DateTime maxTime = DateTime.MinValue;
+			int equalIndex = item.Index;
+			TimeLineItem maxItem = null;
+			foreach (TimeLineItem ti in Items)
+			{
+				DateTime timeLineItem = ti.StartTime;
+				// The latest start not after this item. Among equal starts, only items with a
+				// lower Index qualify, and with >= the last one enumerated wins.
+				if (timeLineItem <= startTime && timeLineItem >= maxTime)
+					if (timeLineItem != startTime || !item.Equals(ti) && ti.Index < equalIndex)
+					{
+						maxTime = timeLineItem;
+						maxItem = ti;
+					}
+			}
+			InitScrollEvent(FocusZone.Items);
+			if (maxItem != null)
+				CurrentItem = maxItem;
+		}
+	
+		public void MovePrevious(TimeLineItem item, bool sameGroup)
+		{
+			if (item == null) throw new ArgumentNullException();
+			// With groups present and sameGroup false, navigation ignores groups and follows start
+			// time order.
+			if (!sameGroup && this.Groups.Count > 0)
+			{
+				MovePrevious(item);
+				return;
+			}
+			// Without groups, the row is looked up at item.Index in m_rows.
+			if (this.Groups.Count == 0)
+				SelectPreviousRow((TimeLineRow)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+			else
+			{
+				foreach (TimeLineRow row in this.m_rows)
+				{
+					// Walks from the group row one level above the item, so the move stays inside
+					// that group.
+					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
+						this.SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
+				}
+				
+			}
+			InitScrollEvent(FocusZone.Items);
+			if (this.m_currentItem != null)
+			{
+				EnsureVisible(this.m_currentItem);
+				EnsureFirstDateVisible(this.m_currentItem);
+			}
+		}
+		
+		public void MoveNext()
+		{
+			if (CurrentItem != null)
+				MoveNext(CurrentItem);
+		}
+
+		public void MoveNext(TimeLineItem item)
+		{
+			if (item == null) throw new ArgumentNullException();
+			DateTime startTime = item.StartTime;
+			DateTime minTime = DateTime.MaxValue;
+			TimeLineItem minItem = null;
+			foreach (TimeLineItem ti in Items)
+			{
+				DateTime timeLineItem = ti.StartTime;
+				// The earliest start not before this item. Among equal starts, only items with a
+				// higher Index qualify, and with strict < the first one enumerated wins.
+				if (timeLineItem >= startTime && timeLineItem < minTime)
+					if (timeLineItem != startTime || !item.Equals(ti) && ti.Index > item.Index)
+					{
+						minTime = timeLineItem;
+						minItem = ti;
+					}
+			}
+			InitScrollEvent(FocusZone.Items);
+			if (minItem != null)
+				CurrentItem = minItem;
+		}
+
+		public void MoveNext(TimeLineItem item, bool sameGroup)
+		{
+			if (item == null) throw new ArgumentNullException();
+			if (!sameGroup && this.Groups.Count > 0)
+			{
+				MoveNext(item);
+				return;
+			}
+			if (this.Groups.Count == 0)
+				SelectNextRow((TimeLineRow)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+			else
+			{
+				foreach (TimeLineRow row in this.m_rows)
+				{
+					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
+						this.SelectNextRow(row, item.StartTime, item.Level, item.Index);
+				}
+			}
+			InitScrollEvent(FocusZone.Items);
+			if (this.m_currentItem != null)
+			{
+				EnsureVisible(this.m_currentItem);
+				EnsureFirstDateVisible(this.m_currentItem);
+			}
+		}
+		
+		public TimeLineItem GetNextItem(TimeLineItem item)
+		{
+			if (this.Groups.Count == 0)
+			{
+				SelectNextRow((TimeLineRow)m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				// Reads back m_currentItem after SelectNextRow, so the result is whatever that
+				// call leaves there.
+				return this.m_currentItem;
+			}
+			foreach (TimeLineRow row in this.m_rows)
+			{
+				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
+				{
+					if (row.GroupIndex == item.GroupIndex)
+					{
+						SelectNextRow(row, item.StartTime, item.Level, item.Index);
+						return this.m_currentItem;
+					}
+				}
+			}
+			return null;
+		}
+
+		public TimeLineItem GetPreviousItem(TimeLineItem item)
+		{
+			if (this.Groups.Count == 0)
+			{
+				SelectPreviousRow((TimeLineRow)m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				return this.m_currentItem;
+			}
+			foreach (TimeLineRow row in this.m_rows)
+			{
+				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
+				{
+					if (row.GroupIndex == item.GroupIndex)
+					{
+						SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
+						return this.m_currentItem;
+					}
+				}
+			}
+			return null;
+		}
+		#endregion
+
+		#region Get Item Methods
+        /// <include file="doc.xml" path="doc/GetItemsFromRange/method/*" />
+		public TimeLineItem[] GetItemsFromRange(DateRange range)
+		{
+			ArrayList list = Items.GetItemsFromRange(range);
+			TimeLineItem[] TLItem = new TimeLineItem[list.Count];
+			int i = 0;
+			foreach (TimeLineItem timeLineItem in list)
+			{
+				TLItem.SetValue(timeLineItem, i);
+				i++;
+			}
+			return TLItem;
+		}
+
+        /// <include file="doc.xml" path="doc/GetItemAt/method[1]/*" />
+        /// <param name="x">The target x-coordinate, in scroll client coordinates.</param>
+        /// <param name="y">The target y-coordinate, in scroll client coordinates.</param>
+		public TimeLineItem GetItemAt(int x, int y)
+		{
+			if (this.m_items == null)
+				return null;
+			// Points left of the time area, or on any tier header, never hit an item.
+			if (x<this.GetOffsetLeft(ClientRectangle.Left))
+				return null;
+			if (MiddleTier.Rectangle.Contains(x,y))
+				return null;
+			if (BottomTier.Rectangle.Contains(x,y))
+				return null;
+			if (TopTier.Rectangle.Contains(x,y))
+				return null;
+
+			// Scans from the end, so with overlapping rectangles the item later in m_items wins.
+			for (int i=this.m_items.Count-1; i>=0; i--)
+			{
+				TimeLineItem item = (TimeLineItem)this.m_items[i];
+				if (item.Rectangle.Contains(x, y))
+					return item;
+			}
+			return null;
+		}
+
+        /// <include file="doc.xml" path="doc/GetItemAt/method[2]/*" />
+        /// <param name="pt">Point being tested for in client coordinates.</param>
+        public TimeLineItem GetItemAt(Point pt)
+		{
+			return GetItemAt(pt.X,pt.Y);
+		}
+
+        /// <include file="doc.xml" path="doc/GetItemAt/method[3]/*" />
+        public TimeLineItem GetItemAt()
+        {
+            Point pt = this.PointToClient(Cursor.Position);
+            return GetItemAt(pt.X, pt.Y);
+        }
+
+		#endregion
+		#region M & P
+		private TimeLineRow HotRow
+		{ 
+			get { return m_hotRow; } 
+			set 
+			{ 
+				if (m_hotRow != value)
+				{
+					if (m_hotRow != null)
+                    {
+						m_hotRow.RowIsHot = false;
+                        // Only the expand box is repainted, and only when themed group rows are
+                        // drawn.
+                        if (ShouldApplyTheme(ThemedArea.GroupRows))
+                            this.Invalidate(m_hotRow.ExpandFishbowl);
+                    }
+					m_hotRow = value;
+					if (m_hotRow != null)
+                    {
+						m_hotRow.RowIsHot = true;
+                        if (ShouldApplyTheme(ThemedArea.GroupRows))
+                            this.Invalidate(m_hotRow.ExpandFishbowl);
+                    }
+				}
+			} 
+		}
+
+		private TimeLineItem HotItem
+		{
+			get { return m_hotItem; }
+			set
+			{
+				if (m_hotItem != value)
+				{
+					// The old item's tooltip is torn down before the new one is considered.
+					if (m_hotItem != null)
+					{
+						if (this.StandardToolTip != null)
+						{
+							this.StandardToolTip.Dispose();
+							this.StandardToolTip = null;
+						}
+						if (this.myToolTip != null)
+						{
+							this.myToolTip.Hide();
+							this.myToolTip = null;
+						}
+					}
+					m_hotItem = value;
+					if (m_hotItem != null)
+					{
+						string tooltext = "";
+						switch (m_itemToolTip)
+						{
+							case ItemToolTip.UseToolTipText:
+								tooltext = m_hotItem.ToolTipText;
+								break;
+							case ItemToolTip.UseItemText:
+								tooltext = m_hotItem.Text;
+								break;
+							case ItemToolTip.UseToolTipMember:
+								tooltext = GetToolTipMemberText(m_hotItem);
+								break;
+						}
+						// An empty text shows nothing. This includes ItemToolTip values not listed
+						// in the switch.
+						if (tooltext.Length > 0)
+							ShowToolTip(m_hotItem, tooltext);
+					}
+				}
+			}
+		}
+
+		[LocalizableAttribute(true), 
+		Category("Timescale"), 
+		DefaultValue(TimeFormat.TwelveHours),
+		 Description("Indicates the hour time format for the TimeLine")]
+		public TimeFormat TimeFormat
+		{
+			get { return m_HourFormat; }
+			set
+			{
+				if (m_HourFormat != value)
+				{
+					m_HourFormat = value;
+					Invalidate();
+				}			
+			}
+		}
+
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		[Browsable(false)]
+		public WorkingHoursSchema WorkingHourSchema
+		{
+			get { return m_workingHourSchema; }
+		}
+
+		[DefaultValue(5000),
+		 Description("Determines the length of time the tooltip remains visible if the pointer is stationary inside the tooltip region")]
+		public int ToolTipDelay
+		{
+			get { return m_ToolTipDelay; }
+			set { m_ToolTipDelay = value; }
+		}
+
+		private void ShowToolTip(TimeLineItem item, string tooltext)
+		{
+			UIPermission p = new UIPermission(UIPermissionWindow.AllWindows);
+			// The assert covers only FindForm and is reverted in finally, so it never outlasts
+			// this call.
+			p.Assert();
+			Form f;
+			try { f = this.FindForm(); }
+			finally { CodeAccessPermission.RevertAssert(); }
+			// Shows only when the owning form has focus, or when the control is not on a form.
+			if (f == null || f.ContainsFocus)
+			{
+				if (VisualStyleHelper.IsAppThemed)
+				{
+					if (this.myToolTip == null)
+					{
+						if (this.myToolTip == null)
+						{
+							this.myToolTip = new ThemedToolTip();
+						}
+						this.myToolTip.ToolTipDelay = m_ToolTipDelay;
+						this.myToolTip.ToolTipMousePos = new Size(0, 0);
+																												
+						this.myToolTip.Font = this.Font;
+						this.myToolTip.Show(tooltext,this);
+					}
+				}
+				else if (this.StandardToolTip == null)
+				{
+					this.StandardToolTip = new ToolTip();
+					this.StandardToolTip.AutoPopDelay = m_ToolTipDelay;
+					this.StandardToolTip.ShowAlways = true;
+					this.StandardToolTip.SetToolTip(this,tooltext);
+				}
+			}
+		}
+		#endregion
+		#region Helper Methods
+		internal DateTime Floor(DateTime date, TimeLineInterval interval, int diff)
+		{
+			int second;
+			int d;
+			int hour;
+			int minute;
+			int year;
+			int month;
+			int AmountOfWeeks;
+			int WeekF;
+			switch(interval)
+			{
+				case TimeLineInterval.Second:
+					if (diff!=1)
+					{
+						// Floors to a multiple of diff within the minute. For example, with diff
+						// 15, 14:35:37 becomes 14:35:30. Sub-second parts are kept.
+						second = date.Second % diff;
+						if (second > 0)
+							date = date.AddSeconds(-second);
+					}
+					break;
+				case TimeLineInterval.Day:
+					date = date.Date;
+					if (diff!=1)
+					{
+						// Multiples are counted from DateTime's tick origin, not from the start of
+						// the month or year. diff must be at least 1, because zero throws
+						// DivideByZeroException from %.
+						d = (int)(date.Ticks / TimeSpan.TicksPerDay)%diff;
+						if (d > 0)
+							date = date.AddDays(-d);
+					}
+					break;
+				case TimeLineInterval.Hour:
+					date = new DateTime(date.Year,date.Month,date.Day,date.Hour,0,0);
+					if (diff!=1)
+					{
+						// Hours counted from the tick origin. With diff 6, 14:00 gives 2 and
+						// floors to 12:00.
+						hour = (int)(date.Ticks / TimeSpan.TicksPerHour)%diff;
+						if (hour > 0)
+							date = date.AddHours(-hour);
+					}
+					break;
+				case TimeLineInterval.Minute:
+					date = new DateTime(date.Year,date.Month,date.Day,date.Hour,date.Minute,0);
+					if (diff!=1)
+					{
+						minute = (int)(date.Ticks / TimeSpan.TicksPerMinute)%diff;
+						if (minute > 0)
+							date = date.AddMinutes(-minute);
+					}
+					break;
+				case TimeLineInterval.Year:
+					date = new DateTime(date.Year,1,1,0,0,0);
+					if (diff!=1)
+					{
+						// For example, with diff 10, 2024 floors to 2020.
+						year = date.Year%diff;
+						if (year!=0)
+							date = date.AddYears(-year);
+					}
+					break;
+				case TimeLineInterval.Month:
+					date = new DateTime(date.Year,date.Month,1,0,0,0);
+					if (diff!=1)
+					{
+						// For example, with diff 3, May 2024 gives 2024*12+5 = 24293, and 24293 %
+						// 3 = 2, so it floors to March 2024.
+						month = (date.Year*12+date.Month)%diff;
+						if (month!=0)
+							date = date.AddMonths(-month);
+					}
+					break;
+				case TimeLineInterval.Week:
+					date = FloorLargerIntervals(date);
+					if (diff!=1)
+					{
+						// Steps back whole weeks by the week-of-year number modulo diff. The week
+						// is taken from the current culture's calendar using this control's week
+						// rule and first day.
+						AmountOfWeeks = DateTimeFormatInfo.CurrentInfo.Calendar.GetWeekOfYear(date,this.WeekRule,NativeMethods.ToDayOfWeek(this.FirstDayOfWeek));
+						WeekF = AmountOfWeeks % diff;
+						if (WeekF >0)
+							date = date.AddDays(-WeekF*7);
+					}
+					break;
+			}
+			return date;
+		}
+		#endregion
+
+		#region Drag and Drop infrastructure
+
+		//returns true if coordinates are outside the drag box around the start point
+		internal bool IsOutsideDragSize(int x, int y)
+		{	
+			// The box extends the system drag size on each side of the start point. A 4×4 drag
+			// size gives an 8×8 box.
+			Size size = SystemInformation.DragSize;
+			Rectangle dragBox =
+				new Rectangle(this.m_StartPoint.X - size.Width,
+				this.m_StartPoint.Y - size.Height,
+				size.Width * 2,
+				size.Height * 2);
+
+			if (dragBox.Contains(x,y) == false)
+				return true;
+			return false;
+		}
+
+		//Initiates the drag
+		private void DragInitiate()
+		{
+			// Commits or validates any open in-place edit before items are cloned.
+			ValidateEdit();
+			m_dragMasterItem = m_currentItem;
+			m_dragItemsList = new ArrayList();
+			foreach (ITimeLineObject dragItem in SelectedItems)
+			{
+				if (dragItem.ItemType == ItemType.TimeLineItem)
+				{
+					ItemDragEventArgs ide = new ItemDragEventArgs(dragItem.Item, m_dragType);
+					OnItemDrag(ide);
+					if (!ide.Cancel)
+					{
+						// Each drag works on a clone. An item whose ItemDrag is cancelled is
+						// neither cloned nor deselected.
+						TimeLineItem test = dragItem.Item.Clone();
+						m_dragItemsList.Add(test);
+						if (dragItem.Item == m_currentItem)
+							m_dragMasterItem = test;
+						dragItem.Item.IsSelectedInternal = false;
+					}
+					else
+						if (ide.Item == m_currentItem)
+						m_dragMasterItem = null;
+				}
+			}
+			if (m_dragItemsList.Count == 0)
+				return;
+			// If the current item was cancelled or not selected, the first clone drives the drag
+			// instead.
+			if (m_dragMasterItem == null)
+				m_dragMasterItem = (TimeLineItem)m_dragItemsList[0];
+			// Grab offset from the item's left edge, measured in bottom-tier units rather than
+			// pixels. AllMove subtracts it so the item keeps its position under the pointer
+			// instead of jumping its start to the pointer.
+			m_dragYOffset = (this.m_StartPoint.X - (int)(m_dragMasterItem.Rectangle.X)) / tempHTierWidth;
+			
+			bool allowDrop = this.AllowDrop;
+			// The control must accept drops onto itself for its own drag events to fire. The
+			// previous AllowDrop value is put back after the drag.
+			NativeMethods.SetAllowDrop(this, true);
+			this.m_dragging = true;
+
+			
+			// DoDragDrop blocks until the drop or cancel. Clones show the preview while dragging,
+			// and the real items change only afterwards in MouseRedrop, and only if
+			// OnQueryContinueDrag saw a Drop action.
+			if (m_dragType == ItemDragType.Move)
+				this.DoDragDrop(
+					m_dragMasterItem, DragDropEffects.Copy |
+					DragDropEffects.Move | DragDropEffects.Scroll);
+			else
+				this.DoDragDrop(m_dragMasterItem, DragDropEffects.Move);
+			if (this.m_mouseUnDroped)
+			{
+				this.MouseRedrop(this.PointToClient(Cursor.Position));
+				this.m_mouseUnDroped = false;
+			}
+			// Reselects the items deselected above, whether the drag was dropped or cancelled.
+			foreach (TimeLineItem x in m_dragItemsList)
+			{
+				x.Item.IsSelectedInternal = true;
+			}
+
+			m_dragging = false;
+			NativeMethods.SetAllowDrop(this, allowDrop);
+			m_dragItemsList = null;
+			m_StartPoint = Point.Empty;
+			Invalidate();
+			Update();
+		}
+
+		protected override void OnGiveFeedback(GiveFeedbackEventArgs e)
+		{
+			base.OnGiveFeedback(e);
+			if (m_dragType != ItemDragType.Move)
+				e.UseDefaultCursors = false;
+			else
+				e.UseDefaultCursors = true;
+		}
+
+		protected override void OnDragOver(DragEventArgs e)
+		{
+			base.OnDragOver(e);
+			if (this.m_dragging && m_dragType == ItemDragType.Move)
+			{
+				e.Effect = DragDropEffects.Move;
+			}
+		}
+
+		protected override void OnDragLeave(EventArgs e)
+		{
+			base.OnDragLeave(e);
+			if (this.m_dragging)
+			{
+				DropNullTest();
+				Invalidate();
+				Update();
+			}
+		}
+		
+		protected override void OnQueryContinueDrag(QueryContinueDragEventArgs e)
+		{
+			// Runs repeatedly while the drag is active. It drives auto-scroll and updates the
+			// clone preview on each call.
+			if (e.EscapePressed)
+				e.Action = DragAction.Cancel;
+			else
+			{
+				Point pt = this.PointToClient(Cursor.Position);
+				OverScroll(pt);
+				DateTime dateTime = GetDateTimeAt(pt);
+				if (this.m_SnapToGridLines)
+					dateTime = Floor(dateTime, this.BottomTier.Interval, this.BottomTier.Count);
+				// GetDateTimeAt returns MinValue when the pointer is outside the time grid. The
+				// clones then snap back to their original values.
+				if (dateTime == DateTime.MinValue)
+					this.DropNullTest();
+				else
+					if (m_dragType == ItemDragType.Move)
+				{
+					AllMove(dateTime, pt);
+					DropUnHighlight();
+				}
+				else
+					if (m_dragType == ItemDragType.EndTimeChange)
+				{
+					if (this.m_SnapToGridLines)
+						dateTime = dateTime.AddSeconds(OOTest(dateTime, false));
+					// Clamped so a resize never makes the end earlier than the start.
+					if (dateTime < m_dragMasterItem.StartTime)
+						dateTime = m_dragMasterItem.StartTime;
+					ColDrag(dateTime,pt);
+				}
+				else
+				{
+					// Same rule for the start edge: it never goes past the end time.
+					if (dateTime > m_dragMasterItem.EndTime)
+						dateTime = m_dragMasterItem.EndTime;
+					RowDrag(dateTime,pt);
+				}
+				Invalidate();
+			}
+			if (e.Action == DragAction.Drop)
+			{
+				// Flags the drop so DragInitiate applies it through MouseRedrop once DoDragDrop
+				// returns.
+				this.m_dragging = false;
+				this.m_mouseUnDroped = true;
+			}
+			base.OnQueryContinueDrag (e);
+		}
+
+		private void DropNullTest()
+		{
+			foreach (TimeLineItem item in this.m_dragItemsList)
+			{
+				item.ReverseDragValues();
+			}
+			DropUnHighlight();
+		}
+
+
+		//Determines the type of drop currently being held and performs the drop
+		private void MouseRedrop(Point pt)
+		{
+			// Taken before the move so that the group holding the item before the drop gets its
+			// rows refreshed.
+			TimeLineRow dropRow = GetRowOfItem(m_dragMasterItem.Item);
+			if (m_dragType == ItemDragType.Move)
+			{
+				// The target group is read at the master clone's dragged Y, so every dragged item
+				// goes to the same group.
+				TimeLineGroupRow dRow=GetGroupRowAt(new Point(pt.X,(int)m_dragMasterItem.Rectangle.Y));
+				bool CanDoDataEntery = CheckCanDoDataEntry(dRow);
+				// A null target means only the times change. This happens when group change is not
+				// allowed or any field in the group chain is read-only.
+				if (!CanDoDataEntery)
+					dRow = null;
+				DropUnHighlight();
+				DateTime rowStartTime;
+				foreach (TimeLineItem x in this.m_dragItemsList)
+				{
+					if (this.m_SnapToGridLines)
+					{
+						rowStartTime = GetDateTimeAt((int)x.Rectangle.X + 1);
+						rowStartTime = this.Floor(rowStartTime, this.BottomTier.Interval, this.BottomTier.Count);
+					}
+					else
+						rowStartTime = GetDateTimeAt((int)x.Rectangle.X);
+					// End is rebuilt from the duration so a move never changes an item's length.
+					DateTime rowEndTime = rowStartTime + x.Duration;
+					DroppingItemEventArgs die = new DroppingItemEventArgs(x.Item, rowStartTime, rowEndTime, dRow);
+					OnDroppingItem(die);
+					// DroppingItem is raised per item, so cancelling one leaves the others moved.
+					if (!die.Cancel)
+					{
+						x.Item.Move(rowStartTime, rowEndTime);
+						if (dRow != null)
+							FillGroupRowData(dRow, x.Item);
+						ItemEventArgs ide = new ItemEventArgs(x.Item);
+						OnItemDropped(ide);
+					}
+				}
+			}
+			else if (m_dragType == ItemDragType.EndTimeChange)
+				m_dragMasterItem.Item.EndTime = m_dragMasterItem.EndTime;
+			else
+				m_dragMasterItem.Item.StartTime = m_dragMasterItem.StartTime;
+			if (dropRow != null && dropRow.GroupRow != null)
+				dropRow.GroupRow.GroupRootRow.Root.RefreshRows();
+			ResetDrag();
+		}
+        private void FillGroupRowData(TimeLineGroupRow groupRow, TimeLineItem item)
+        {
+            // Writes this group's value into the item, then each ancestor's value up to the root
+            // group.
+            item.SetValue(groupRow.Group.Field, groupRow.Value);
+            if (groupRow.ParentRow != null)
+                this.FillGroupRowData(groupRow.ParentRow, item);
+        }
+		private void ColDrag(DateTime date, Point pt)
+		{
+			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,m_dragMasterItem.Item.StartTime,date,dGroupRow);
+			OnDraggingItem(drgie);
+			if (drgie.Cancel)
+				return;
+			double dur = Duration(m_dragMasterItem.StartTime,date);
+			this.m_dragMasterItem.EndTime = date;
+			this.m_dragMasterItem.DragDuration = dur;
+			// Pixel width equals the duration in bottom-tier units times the unit width. For
+			// example, 2.5 units × 30 px gives 75 px.
+			this.m_dragMasterItem.DragWidth = dur*tempHTierWidth;
+		}
+
+		private void RowDrag(DateTime date, Point pt)
+		{
+			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,date,m_dragMasterItem.Item.EndTime,dGroupRow);
+			OnDraggingItem(drgie);
+			if (drgie.Cancel)
+				return;
+			this.m_dragMasterItem.StartTime = date;
+			double cumulativeWidth = Duration(myGridArea.Start, date);
+			// Pixel left of the new start: units since the grid start, minus the horizontal scroll
+			// offset, times the unit width.
+			float dragX = this.ClientRectangle.Left + (float)((cumulativeWidth - hOffset)*tempHTierWidth);
+			this.m_dragMasterItem.DragLeft = (int)dragX;
+			double dragDur = Duration(date,this.m_dragMasterItem.EndTime);
+			this.m_dragMasterItem.DragDuration = dragDur;
+			this.m_dragMasterItem.DragWidth= dragDur*tempHTierWidth;
+		}
+
+		//returns true if the items may be moved to the group row
+		private bool CheckCanDoDataEntry(TimeLineGroupRow groupRow)
+		{
+			if (groupRow != null && (this.allowItemDrag & AllowItemDrag.GroupChange) == AllowItemDrag.GroupChange)
+			{
+				while (groupRow != null)
+				{
+					if (groupRow.Group.Field.ReadOnly)
+						return false;
+					groupRow = groupRow.ParentRow;
+				}
+				return true;
+			}
+			return false;
+		}
+
+		private void AllMove(DateTime date, Point pt)
+		{
+			try
+			{
+				TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
+				if (m_dragMasterItem == null || m_dragItemsList == null)
+					return;
+				// Converts the pointer time back to the item's start by removing the grab offset
+				// in bottom-tier intervals. The DraggingItem event therefore reports the start and
+				// end the item would get.
+				DateTime dragStart = AddIntervals(date, -(float)m_dragYOffset);
+				DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,dragStart,dragStart.Add(m_dragMasterItem.Duration),dGroupRow);
+				OnDraggingItem(drgie);
+				if (drgie.Cancel)
+					return;
+				double cumulativeWidth = Duration(MinDate, date);
+				cumulativeWidth -= m_dragMasterItem.DragPosition;
+				int level = -1;
+				TimeLineRow row = GetRowAt(pt);
+				bool canChangeGroup = CheckCanDoDataEntry(dGroupRow);
+				if (canChangeGroup && row != null && row.RowType == RowType.Record)
+				{
+					if (row.GroupRow != null)
+					{
+						if (row.GroupRow.RowType == RowType.Record || row.GroupRow != null)
+							level = row.GroupRow.Level;
+						else
+							level = row.GroupRow.Level + 1;
+					}
+					else
+						level = row.Level;
+				}
+				foreach (TimeLineItem item in m_dragItemsList)
+				{
+					item.DragPosition = item.DragPosition + (cumulativeWidth - m_dragYOffset);
+					item.DragEndPosition = item.DragEndPosition + (cumulativeWidth - m_dragYOffset);
+					if (level >= 0)
+					{
+						item.DragGroupLevel = level;
+						item.DragLevelOffset = row.Level - level;
+					}
+				}
+			}
+			catch (Exception ex)
+			{
+				MessageBox.Show(ex.ToString());
+			}
+		}
+		#endregion
+
+		#region overscroll
+		private void OverScroll(Point pt)
+		{
+			bool scroll = false;
+			Rectangle r = this.ClientRectangle;
+			r.Width = this.Bounds.Width;
+			r.Height = this.Bounds.Height;
+			if (r.Contains(pt))
+			{
+				// A 20-pixel band along each edge starts auto-scroll. Horizontal edges are tested
+				// first, so corners scroll horizontally.
+				if ( pt.X >= this.ClientRectangle.Right - 20)
+				{
+					m_OvDirection=true;
+					scroll=true;
+					m_OvVertical = false;
+				}
+				else if ( pt.X <= this.ColumnRowTestX() || (this.ColumnRowTestX() == this.ClientRectangle.Left && pt.X <= this.ColumnRowTestX() + 20))
+				{
+					m_OvDirection=false;
+					scroll=true;
+					m_OvVertical = false;
+				}
+				else if ( pt.Y + 20>= this.ClientRectangle.Bottom)
+				{
+					m_OvDirection=true;
+					scroll=true;
+					m_OvVertical = true;
+				}
+				else if ( pt.Y <= TopTierHeight + this.ClientRectangle.Top + 1)
+				{
+					m_OvDirection=false;
+					scroll=true;
+					m_OvVertical = true;
+				}
+			}
+			if (scroll == true)
+			{
+				if (m_Overscroll== false)
+				{
+					m_Overscroll = true;
+					m_OverTime = System.DateTime.Now.Ticks;
+				}
+				else
+				{
+					// Ticks are 100 ns, so dividing by 10000 gives milliseconds. It scrolls at
+					// most one step per 50 ms. The first call into the band only starts the clock.
+					long msec = System.DateTime.Now.Ticks - m_OverTime;
+					if ((msec/10000)>= 50)
+					{
+						OverUpdate();
+						m_OverTime = System.DateTime.Now.Ticks;
+					}
+				}
+			}
+			else
+				m_Overscroll = false;
+		}
+
+		private void OverUpdate()
+		{	
+			if (m_OvVertical)
+			{
+				if (m_OvDirection)
+				{
+					this.VScrollBar.Value++;
+				}
+				else
+				{
+					this.VScrollBar.Value--;
+				}
+			}
+			else
+			{
+				if (m_OvDirection)
+				{
+					// Setting Value does not raise the Scroll event, so the horizontal step
+					// reports itself through OnHorizontalScroll.
+					this.HScrollBar.Value++;
+					OnHorizontalScroll(ScrollEventType.SmallIncrement);
+				}
+				else
+				{
+					this.HScrollBar.Value--;
+					OnHorizontalScroll(ScrollEventType.SmallDecrement);
+				}
+			}
+		}
+        
+		internal int ColumnRowTestX()
+		{
+			int i = this.ClientRectangle.Left;
+			if (m_groupsTLRows.Count>0)
+			{
+				// One indent per group level except the last, then either the header width or one
+				// more indent. For example, 3 groups, indent 20 and header 100 give Left+140.
+				i += (m_groupsTLRows.Count-1)*GroupIndent;
+				if (m_RowHeaderWidth)
+				{
+					i += RowHeaderWidth;
+				}
+				else
+					i += GroupIndent;
+			}
+			return i;
+		}
+		#endregion
+
+		#region Selection Methods
+		protected override void OnMouseMove(MouseEventArgs e)
+		{
+			base.OnMouseMove (e);
+			if (e.Button == MouseButtons.Left && !m_StartPoint.IsEmpty && IsOutsideDragSize(e.X,e.Y))
+			{
+				bool pickup=false;
+				Rectangle rec = this.m_currentItem.Bounds;
+				bool AddSmidge = false;
+				// Items narrower than 10 px are hit-tested as 10 px wide so a resize can still be
+				// grabbed. The pointer's direction then picks which edge moves.
+				if (rec.Width < 10)
+				{
+					rec.Width=10;
+					AddSmidge = true;
+				}
+				if (((this.allowItemDrag & AllowItemDrag.Resize) == AllowItemDrag.Resize) && rec.Contains(m_StartPoint))
+				{
+					
+					if (AddSmidge)
+					{
+						if (m_StartPoint.X < e.X)
+							m_dragType = ItemDragType.EndTimeChange;
+						else
+							m_dragType = ItemDragType.StartTimeChange;
+						pickup=true;
+					}
+					else
+						if (m_StartPoint.X >= (rec.Right-5))
+					{
+						m_dragType = ItemDragType.EndTimeChange;
+						pickup=true;
+					}
+					else
+						if (m_StartPoint.X <= (rec.X+5))
+					{
+						m_dragType = ItemDragType.StartTimeChange;
+						pickup=true;
+					}
+					else
+						if ((this.allowItemDrag & AllowItemDrag.Move)==AllowItemDrag.Move)
+					{
+						m_dragType = ItemDragType.Move;
+						pickup=true;
+					}
+				}
+				else
+					if ((this.allowItemDrag & AllowItemDrag.Move)==AllowItemDrag.Move)
+				{
+					m_dragType = ItemDragType.Move;
+					pickup=true;
+				}
+				if (pickup)
+				{
+					DragInitiate();
+					return;
+				}
+			}
+			// Range selection on the time scale. The pointer time is floored to the bottom tier,
+			// and the view scrolls when the pointer leaves the client area.
+			if (m_boundsDrag)
+			{
+				DateTime endTime = this.GetDateTimeAt(e.X);
+				if (endTime == System.DateTime.MinValue)
+				{
+					if (e.X >= ClientRectangle.Right)
+					{
+						endTime = this.GetDateTimeAt(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
+						this.FirstDate = m_firstDate.AddSeconds(this.HOffsetDiff(false));
+					}
+					else if (e.X <= ClientRectangle.Left)
+					{
+						endTime = m_firstDate.AddSeconds(-this.HOffsetDiff(true));
+						this.FirstDate = endTime;
+					}
+				}
+				endTime = this.Floor(endTime,this.BottomTier.Interval,this.BottomTier.Count);
+				
+
+				// Keeps Start before End. When dragging left of the anchor, the pointer becomes
+				// Start, and the anchor plus one interval becomes End.
+				if (endTime < m_boundsStartTime)
+				{
+					if (endTime != m_boundsDiffRec.Start)
+					{
+						m_boundsDiffRec.Start = endTime;
+						m_boundsDiffRec.End = m_boundsStartTime.AddSeconds(this.HOffsetDiff(false));
+					}
+				}
+				else if ((endTime != m_boundsDiffRec.Start)||(endTime != m_boundsDiffRec.End))
+				{
+					m_boundsDiffRec.End = endTime.AddSeconds(this.HOffsetDiff(false));
+					m_boundsDiffRec.Start = m_boundsStartTime;
+				}
+				this.Invalidate(this.BottomTier.Rectangle );
+				return;
+			}
+			TimeLineItem overitem = GetItemAt(e.X,e.Y);
+			this.HotItem = overitem;
+			
+			if (overitem == null)
+			{
+				TimeLineRow hotRow = GetRowAt(e.X,e.Y);
+				if (hotRow != null && (hotRow.RowType == RowType.Group || hotRow.GroupRow != null))
+				{
+					if (hotRow.ExpandFishbowl.Contains(e.X,e.Y))
+					{
+						this.HotRow = hotRow;
+						return;
+					}
+				}
+				this.HotRow = null; 
+			}
+		}
+		#endregion
+		
+		protected override void  OnGotFocus(EventArgs e)
+		{
+			base.OnGotFocus (e);
+			Invalidate();
+		}
+
+		protected override void  OnLostFocus(EventArgs e)
+		{
+			base.OnLostFocus (e);
+			if (m_snapWheel)
+			{
+				// Closes any dropped-down display or zoom wheel when focus leaves.
+				if (this.m_displayWheel.m_zoomWheel != null && this.m_displayWheel.m_zoomWheel.m_timeWheelUnDrop)
+				{
+					this.m_displayWheel.m_zoomWheel.UnDrop(false);
+				}
+				m_displayWheel.UnDrop(false);
+			}
+			Invalidate();
+		}
+
+		protected override void OnMouseLeave(EventArgs e)
+		{
+			base.OnMouseLeave (e);
+			HotItem = null;
+			HotRow = null;
+		}
+
+
+
+		#region Editing
+		private TimeLineItem TimerItem
+		{
+			get { return m_timerItem; }
+			set
+            {
+                if (m_timerItem != value)
+                {
+                    // Restarts the count for the new item. The previous item is marked elapsed so
+                    // it stops waiting.
+                    hotItemTimer = 0;
+                    if (m_timerItem != null)
+                    {
+                        m_timerItem.TimerElapsed = true;
+                    }
+                    m_timerItem = value;
+                    if (m_timerItem != null)
+                    {
+                        m_timerItem.TimerElapsed = false;
+                        ttTimer.Interval = 300;
+                        ttTimer.Start();
+                    }
+                }
+            }
+		}
+		#endregion
+
+		#region InPlace Editing 
+		internal void StopEdit()
+		{
+			m_editItem = null;
+			// Discards the editor without writing its text back. The InPlaceEditItem setter is the
+			// path that commits.
+			m_sEditItem.Dispose();
+			m_sEditItem = null;
+		}
+
+		internal bool ValidateEdit()
+		{
+			if (m_sEditItem != null)
+			{
+				string newText = m_sEditItem.EditTextBox.Text;
+				ValidatingItemTextEventArgs e = new ValidatingItemTextEventArgs(m_editItem, newText);
+				OnValidatingItemText(e);
+				// On success, clearing InPlaceEditItem commits the text. On cancel the editor
+				// stays open and regains focus.
+				if (!e.Cancel)
+				{
+					InPlaceEditItem = null; 
+				}
+				else
+				{
+					NativeMethods.FocusContainer(m_sEditItem.EditTextBox);
+				}
+				return !e.Cancel;
+			}
+			else
+			{
+				HideToolTip();
+				return true;
+			}
+		}
+
+		internal TimeLineItem InPlaceEditItem
+		{
+			get { return m_editItem; }
+			set
+			{
+				if (m_editItem != value)
+				{
+					HideToolTip();
+					if (m_sEditItem != null && m_editItem != null)
+					{
+						// The old item's text is committed before switching to the new item.
+						m_editItem.Text = m_sEditItem.EditTextBox.Text;
+						UpdateItemText(m_editItem);
+						m_sEditItem.Dispose();
+						m_sEditItem = null;
+					}
+					m_editItem = value;
+					if (m_editItem != null && m_allowEdit)
+						ttTimer.Start();
+				}
+			}
+		}
+
+		#endregion
+
+		private FocusZone GetNextZone(FocusZone zone)
+		{
+			switch(zone)
+			{
+				case FocusZone.Items:
+					// Skips tiers that are not shown. With one tier, Items moves straight to the
+					// bottom tier, and with two tiers to the middle tier.
+					if (TimescaleTiers == TimescaleTiers.ThreeTiers)
+						return FocusZone.TopTierScale;
+					else
+						return GetNextZone(FocusZone.TopTierScale);
+				case FocusZone.TopTierScale:
+					if (TimescaleTiers != TimescaleTiers.OneTier)
+						return FocusZone.MiddleTierScale;
+					else
+						return GetNextZone(FocusZone.MiddleTierScale);
+				case FocusZone.MiddleTierScale:
+					return FocusZone.BottomTierScale;
+				case FocusZone.BottomTierScale:
+					return FocusZone.Items;
+				default:
+					return FocusZone.BottomTierScale;
+			}
+		}
+	}
+}

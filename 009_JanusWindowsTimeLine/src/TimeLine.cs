@@ -1,0 +1,1452 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+using Janus.Windows.Common.Layouts;
+using Janus.Windows.TimeLine.Design;
+using Janus.Windows.TimeLine.Internal;
+
+namespace Janus.Windows.TimeLine
+{
+    /// <summary>
+    /// Represent a time line user control.
+    /// </summary>
+    [Designer(typeof(TimeLineDesigner))]
+    [ListBindable(true)]
+    [DefaultProperty("DataSource")]
+    [ToolboxItem(true)]
+    [LicenseProvider(typeof(TimeLineLicenseProvider))]
+    public partial class TimeLine :
+        ScrollableBase,
+        JanusTimeLineAdapter,
+        JanusTimeLineDropDownAdapter,
+        IJanusCalendarOwner,
+        JanusTimeLineEditorAdapter,
+        ISupportInitialize,
+        IJanusXmlLayoutsSupport,
+        IJanusControl,
+        IJanusFieldOwner,
+        ITextBoxOwner
+    {
+
+        #region Fields
+
+        private System.Windows.Forms.Timer timer;
+        private IContainer components;
+        private Calendar dropDownCalendar;
+        private TimeLineLicenseProvider.at license;
+        private bool useDefaultMenu;
+        private ContextMenu defaultContextMenu;
+        private bool allowEdit;
+        private DateTime firstDate;
+        private int firstDateOffset;
+        private bool allowItemResize;
+        private bool allowMultiSelect;
+        private AllowItemDrag allowItemDrag;
+        private bool readOnly;
+        private object dataSource;
+        internal bool dataBinding;
+        private TimeLineLayout currentLayout;
+        private TimeLineLayout defaultLayout;
+        private TimeLineLayoutCollection layouts;
+        private bool serializeFullLayout;
+        private bool deserializeFullLayout;
+        private bool layoutLoading;
+        private bool deserializeFields;
+        private ItemSizeMode itemSizeMode;
+        private bool rowsDirty;
+        private BindingMemberInfo dataMember;
+        private CurrencyManager currencyManager;
+        private TimeLineGroupCollection groups;
+        private bool groupsChanged;
+        private int groupIndent;
+        private GroupMode groupMode;
+        private bool groupHeaderVisible;
+        private CurrencyManager previousCurrencyManager;
+        private bool bindingsInitialized;
+        private bool listChangedHooked;
+        private bool suspendListChanged;
+        private IBindingList bindingList;
+        internal GroupBuilder groupBuilder;
+        private TimeLineRow rootRow;
+        internal bool rowsInvalid;
+        private string itemToolTipMember;
+        private string itemToolTipFormat;
+        private ItemToolTip itemToolTip;
+        private TimeLineGroupRow[] groupRows;
+        private ArrayList visibleRows;
+        private RowCache rowCache;
+        private bool rowsCached;
+        private System.Data.DataTable totalsTable;
+        private TimeLineGroupHeaderTotalCollection groupHeaderTotals;
+        private TimeLineStoredFilterCollection storedFilters;
+        private IFilterCondition filterCondition;
+        private string startTimeMemberName;
+        private string endTimeMemberName;
+        private string textMemberName;
+        private BindingMemberInfo startTimeMember;
+        private BindingMemberInfo endTimeMember;
+        private BindingMemberInfo textMember;
+        private BindingMemberInfo keyMember;
+        private TimeLineItemCollection items;
+        private TimeLineItemCollection layoutItems;
+        private TimeLineSelectedItemCollection selectedItems;
+        private int focusedItemIndex;
+        private TimeLineField currentField;
+        private TimeLineFieldCollection fields;
+        private AlphaMode alphaMode;
+        private AlphaMode selectionAlphaMode;
+        private AlphaMode headerAlphaMode;
+        private int alphaLevel;
+        private float zoomFactor;
+        private Color selectionColor;
+        internal int rowHeight;
+        private int itemHeight;
+        private float columnWidth;
+        private TierRenderer tierRenderer;
+        private DateTime minDate;
+        private DateTime maxDate;
+        private ArrayList topTierCells;
+        private ArrayList middleTierCells;
+        private bool initialized;
+        private bool inInit;
+        private int updateCount;
+        private bool needsLayout;
+        private int visibleColumns;
+        private double secondsPerPixel;
+        private double pixelsPerSecond;
+        private DateTime lastDate;
+        private bool showTopTier;
+        private bool showMiddleTier;
+        private bool showBottomTier;
+        private bool tierCaptionsVisible;
+        private TimescaleTiers visibleTiers;
+        private bool scrollOnDrag;
+        internal int dragThreshold;
+        private bool dragging;
+        private int dragStartX;
+        private int dragStartY;
+        internal ItemDragHelper dragHelper;
+        private TimeLineRow dragTargetRow;
+        private HoverTracker hoverTracker;
+        private ToolTip toolTip;
+        private TimeLineItem hoverItem;
+        private TimeFormat timeFormat;
+        private WorkingHoursSchema workingHoursSchema;
+        private int dragOffset;
+        private ArrayList draggedItems;
+        private ItemDragType dragType;
+        private double dragSeconds;
+        private TimeLineItem draggedItem;
+        private bool dragStarted;
+        private bool resizingStart;
+        private bool resizingEnd;
+        private bool mouseCaptured;
+        private bool selecting;
+        private long lastClickTicks;
+        private TimeLineItem lastClickedItem;
+        private TimeLineItem editingItem;
+        private ItemTextEditor itemEditor;
+        private Point mouseDownLocation;
+        private TimeLineRow focusedRow;
+        private TimeLineItem focusedItem;
+        private bool selectingRange;
+        private DateRange selectedRange;
+        /// <summary>
+        /// DateTime.MinValue here means there is no keyboard range anchor, and all keyboard range
+        /// handling is skipped.
+        /// </summary>
+        private DateTime rangeAnchor;
+        private GroupMode defaultGroupMode;
+        private BackgroundImageDrawMode backgroundImageDrawMode;
+        private TimeSpan dayStart;
+        private TimeSpan dayEnd;
+        private DayOfWeek workWeekStart;
+        private TimeLineFormatStyle groupRowFormatStyle;
+        private HideSelection hideSelection;
+        private TimeLineFormatStyle selectedFormatStyle;
+        private TimeLineFormatStyle itemFormatStyle;
+        private TimeLineFormatStyle selectedInactiveFormatStyle;
+        private TimeLineFormatStyle tierFormatStyle;
+        private Timescale topTier;
+        private Timescale middleTier;
+        private Timescale bottomTier;
+        private TimescaleTiers timescaleTiers;
+        private TimeLineFormatStyle workingTimeFormatStyle;
+        private TimeLineFormatStyle nonWorkingTimeFormatStyle;
+        private TimeLineFormatStyle groupTotalsFormatStyle;
+        private TimeLineFormatStyle focusCellFormatStyle;
+        private TimeLineFormatStyle timeLineFormatStyle;
+        private int borderWidth;
+        private Appearance appearance;
+        private ItemsLineStyle itemsLineStyle;
+        private TimeLineRow hotRow;
+        private Rectangle itemsArea;
+        private TimeLineFormatConditionCollection formatConditions;
+        private Image expandedGroupImage;
+        private Image collapsedGroupImage;
+        private Image itemImage;
+        private Image backgroundImage;
+        private ImageSource imageSource;
+        private ImageList internalImageList;
+        private ImageList imageList;
+        private bool showWeekNumbers;
+        private System.Globalization.CalendarWeekRule calendarWeekRule;
+        private DayOfWeek firstDayOfWeek;
+        private GridLines gridLines;
+        private GridLineStyle gridLineStyle;
+        private Color gridLineColor;
+        private string noItemsText;
+        private bool noItemsTextVisible;
+        private string dateFormat;
+        private int toolTipDelay;
+        private TimeLineWatermarkImage watermarkImage;
+        private FocusZone focusZone;
+        private bool calendarFocused;
+        private int focusIndex;
+
+        #endregion
+
+        #region Drop-Down Calendar Instance
+
+        /// <summary>
+        /// Gets or sets the drop-down calendar control associated with this combobox.
+        /// </summary>
+        [Description("The drop-down Calendar control associated with this CalendarCombo control.")]
+        [Category("Timescale"),
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Content),
+        Editor(typeof(Janus.Windows.TimeLine.Design.DropDownEditor),
+            typeof(System.Drawing.Design.UITypeEditor))]
+        public Calendar DropDownCalendar
+        {
+            // With Content visibility, the designer writes the calendar's properties into the
+            // existing instance instead of assigning a new one. That is why there is no setter.
+            get
+            {
+                return this.dropDownCalendar;
+            }
+        }
+
+        #endregion
+
+        #region For licensing
+
+        /// <summary>
+        /// license is assigned only in ValidateLicense, so this must not run before validation has
+        /// stored a result.
+        /// </summary>
+        internal TimeLineLicenseProvider.au GetLicenseInfo()
+        {
+            return this.license.a();
+        }
+
+        /// <summary>
+        /// Validates at construction time and stores the result in license. At runtime, validation
+        /// runs under a TimeLineLicenseContext, and the caller's context is restored afterwards
+        /// even if Validate throws. At design time, the designer's own context is used unchanged.
+        /// LicenseManager.Validate throws LicenseException when no license is granted, so that
+        /// exception reaches the caller.
+        /// </summary>
+        private void ValidateLicense()
+        {
+            if (LicenseManager.CurrentContext.UsageMode == LicenseUsageMode.Runtime)
+            {
+                // The lock on typeof(LicenseManager) serialises this context swap with any other
+                // code that locks the same object. Without it, two controls validating at once
+                // could overwrite each other's CurrentContext.
+                lock (typeof(LicenseManager))
+                {
+                    LicenseContext previousContext = LicenseManager.CurrentContext;
+                    try
+                    {
+                        LicenseManager.CurrentContext = new TimeLineLicenseContext();
+
+                        // LockContext stops other code from replacing CurrentContext while
+                        // Validate runs. LicenseManager refuses to change a locked context, so the
+                        // finally block must unlock with the same key before it restores the
+                        // previous context.
+                        LicenseManager.LockContext(ya);
+                        license = (TimeLineLicenseProvider.at)LicenseManager.Validate(typeof(TimeLine), this);
+                    }
+                    finally
+                    {
+                        LicenseManager.UnlockContext(ya);
+                        LicenseManager.CurrentContext = previousContext;
+                    }
+                }
+            }
+            else
+            {
+                license = (TimeLineLicenseProvider.at)LicenseManager.Validate(typeof(TimeLine), this);
+            }
+        }
+
+        #endregion
+
+        /// <summary>
+        /// A null identifier and IsCollection false make the control serialise as a single object
+        /// rather than as a keyed collection.
+        /// </summary>
+        string IJanusXmlLayoutsSupport.Identifier
+        {
+            get
+            {
+                return null;
+            }
+        }
+
+        bool IJanusXmlLayoutsSupport.IsCollection
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// A full layout writes the control's own layout and then, only when at least one exists,
+        /// the stored layouts collection. Otherwise only fields and layoutItems are written.
+        /// Deserialize reads the same keys back, so renaming a key here breaks reading older layout
+        /// files.
+        /// </summary>
+        void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
+        {
+            if (serializeFullLayout)
+            {
+                this.WriteLayout(info);
+                if (layouts.Count > 0)
+                {
+                    info.AddValue(global::b.a("ᒵᓊᓢᓘᓞᓝᓜ"),
+                        layouts);
+                }
+            }
+            else
+            {
+                info.AddValue(global::b.a("ᒯᓒᓎᓕᓍᓜ"),
+                    fields);
+                info.AddValue(global::b.a("ᒲᓝᓎᓖᓜ"),
+                    layoutItems);
+            }
+        }
+
+        /// <summary>
+        /// This is the method that does the real serialization work.
+        /// </summary>
+        /// <param name="info">Created as part of the layout process</param>
+        internal void WriteLayout(JanusLayoutWriter info)
+        {
+            if (currentLayout != null)
+            {
+                // Update runs before the mask is read and before any section is written.
+                this.currentLayout.Update();
+
+                // Each section is written only when its PersistenceMode flag is clear in the
+                // layout's mask. The working-hour schema at the next check is the exception: it is
+                // written only when its flag is set. Check that polarity before adding a flag.
+                if ((this.currentLayout.a() & PersistenceMode.Fields) == 0)
+                {
+                    d(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.Groups) == 0)
+                {
+                    this.b(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.WorkingHourSchema) != 0)
+                {
+                    c(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.GroupHeaderTotals) == 0)
+                {
+                    g(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.StoredFilters) == 0)
+                {
+                    h(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.FilterCondition) == 0)
+                {
+                    i(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.InternalImageList) == 0)
+                {
+                    j(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.AppearanceProperties) == 0)
+                {
+                    m(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.OtherProperties) == 0)
+                {
+                    k(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.FormatConditions) == 0)
+                {
+                    e(info);
+                }
+
+                if ((this.currentLayout.a() & PersistenceMode.DropDownCalendar) == 0)
+                {
+                    l(info);
+                }
+            }
+            else
+            {
+                // With no current layout, every section is written, in the same order as the
+                // masked branch above. Keep the two sequences in step when adding a section.
+                d(info);
+                this.b(info);
+                c(info);
+                g(info);
+                h(info);
+                i(info);
+                j(info);
+                m(info);
+                k(info);
+                e(info);
+                l(info);
+            }
+        }
+
+        void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
+        {
+            if (deserializeFullLayout)
+            {
+                this.a(info, 0);
+            }
+            else
+            {
+                PropertyValue pvFields;
+                // Fields are replaced only when deserializeFields is set. In that case the old
+                // collection is discarded even if the key is absent, which leaves an empty
+                // collection.
+                if (deserializeFields)
+                {
+                    pvFields = info[global::b.a("ᒯᓒᓎᓕᓍᓜ")];
+                    fields = new TimeLineFieldCollection(this);
+                    if (pvFields != null)
+                        pvFields.DeserializeObject(fields);
+                }
+
+                w();
+                this.a(null, new BindingMemberInfo(global::b.a("")), false);
+
+                PropertyValue pvItems = info[global::b.a("ᒲᓝᓎᓖᓜ")];
+                // layoutItems always starts from a fresh collection, so items from an earlier load
+                // never survive.
+                layoutItems = new TimeLineItemCollection(this,
+                    false);
+                pvItems.DeserializeObject(layoutItems);
+            }
+
+            // K runs after both the full and the partial load.
+            K();
+        }
+
+        /// <summary>
+        /// Returns the version of this release at a string.
+        /// </summary>
+        /// <returns>The version of this release at String</returns>
+        public static string GetTimeLineVersion()
+        {
+            return typeof(TimeLine).Assembly.GetName().Version.ToString();
+        }
+
+        TextBox ITextBoxOwner.TextBoxControl
+        {
+            get
+            {
+                if (itemEditor != null)
+                    return itemEditor.ip;
+                return null;
+            }
+        }
+
+        bool ITextBoxOwner.UseDefaultMenu
+        {
+            get
+            {
+                return useDefaultMenu;
+            }
+            set
+            {
+                // A repeated assignment of the same value changes nothing. The editor's menu is
+                // updated only while an editor exists.
+                if (value != useDefaultMenu)
+                {
+                    useDefaultMenu = value;
+
+                    if (itemEditor != null)
+                    {
+                        if (!useDefaultMenu && itemEditor.ip.ContextMenu == GetDefaultContextMenu())
+                            itemEditor.ip.ContextMenu = null;
+                        else
+                            itemEditor.ip.ContextMenu = GetDefaultContextMenu();
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Created once and then reused, so the reference comparison in UseDefaultMenu can
+        /// recognise it.
+        /// </summary>
+        internal ContextMenu GetDefaultContextMenu()
+        {
+            if (defaultContextMenu == null)
+                defaultContextMenu = new ContextMenu();
+            return defaultContextMenu;
+        }
+
+        Control IJanusControl.Control
+        {
+            get
+            {
+                return this;
+            }
+        }
+
+        object IJanusControl.DataSource
+        {
+            get
+            {
+                return this.DataSource;
+            }
+        }
+
+        string IJanusControl.DataMember
+        {
+            get
+            {
+                return this.DataMember;
+            }
+        }
+
+        /// <summary>
+        /// Factory for the shared Janus tooling. The control is its own single field owner, so both
+        /// IJanusControl and IJanusFieldOwner yield a new TimeLine. Any other type throws
+        /// NotImplementedException.
+        /// </summary>
+        object IJanusControl.CreateObject(Type type)
+        {
+            if (type == typeof(IJanusControl))
+            {
+                return new TimeLine();
+            }
+            else if (type == typeof(IJanusField))
+            {
+                return new TimeLineField();
+            }
+            else if (type == typeof(IJanusFieldOwner))
+            {
+                return new TimeLine();
+            }
+            else if (type == typeof(IJanusFilterCondition))
+            {
+                return new TimeLineFilterCondition();
+            }
+            else if (type == typeof(IJanusFormatCondition))
+            {
+                return new TimeLineFormatCondition();
+            }
+            else if (type == typeof(IJanusFormatStyle))
+            {
+                return new TimeLineFormatStyle();
+            }
+            else if (type == typeof(IJanusGroup))
+            {
+                return new TimeLineGroup();
+            }
+            else if (type == typeof(IJanusGroupHeaderTotal))
+            {
+                return new TimeLineGroupHeaderTotal();
+            }
+            else
+            {
+                throw new NotImplementedException();
+            }
+        }
+
+        bool IJanusControl.CanHaveRootFieldOwner
+        {
+            get
+            {
+                return true;
+            }
+        }
+
+        IJanusFieldOwner IJanusControl.RootFieldOwner
+        {
+            get
+            {
+                // The control is always its own root field owner, and replacing it is not
+                // supported.
+                return this;
+            }
+            set
+            {
+                throw new NotImplementedException();
+            }
+        }
+
+        int IJanusControl.FieldOwnersCount
+        {
+            get
+            {
+                return 1;
+            }
+        }
+
+        /// <summary>
+        /// There is exactly one field owner, so index is ignored.
+        /// </summary>
+        IJanusFieldOwner IJanusControl.GetFieldOwner(int index)
+        {
+            return this;
+        }
+
+        System.Collections.IList IJanusControl.FormatStyles
+        {
+            get
+            {
+                // A new list is built on every read, so adding to it does not change the control.
+                ArrayList res = new ArrayList();
+                res.Add(timeLineFormatStyle);
+                res.Add(groupTotalsFormatStyle);
+                res.Add(itemFormatStyle);
+                res.Add(timescaleTiers);
+                res.Add(groupRowFormatStyle);
+                res.Add(selectedFormatStyle);
+                return res;
+            }
+        }
+
+        IJanusLayout IJanusControl.GetLayout()
+        {
+            return this.GetLayout();
+        }
+
+        string IJanusControl.GetVersionString()
+        {
+            return TimeLine.GetTimeLineVersion();
+        }
+
+        ImageList IJanusControl.ImageList
+        {
+            get
+            {
+                return this.ag();
+            }
+        }
+
+        ImageList IJanusControl.LargeImageList
+        {
+            get
+            {
+                return null;
+            }
+        }
+
+        System.Collections.IList IJanusControl.Layouts
+        {
+            get
+            {
+                return this.layouts;
+            }
+        }
+
+        void IJanusControl.LoadJanusLayout(IJanusLayout layout)
+        {
+            // Only TimeLineLayout instances can be loaded. Any other layout type throws
+            // InvalidOperationException.
+            if (!(layout is Janus.Windows.TimeLine.TimeLineLayout))
+                throw new InvalidOperationException();
+
+            this.LoadLayout((Janus.Windows.TimeLine.TimeLineLayout)layout);
+        }
+
+        void IJanusControl.LoadLayout(System.IO.Stream stream)
+        {
+            this.LoadLayoutFile(stream);
+        }
+
+        void IJanusControl.SaveLayout(System.IO.Stream stream)
+        {
+            this.SaveLayoutFile(stream);
+        }
+
+        void IJanusControl.SaveItems(System.IO.Stream stream)
+        {
+            this.SaveItems(stream);
+        }
+
+        void IJanusControl.LoadItems(System.IO.Stream stream)
+        {
+            this.LoadItems(stream);
+        }
+
+        void IJanusControl.LoadItems(System.IO.Stream stream, bool overWriteFields)
+        {
+            this.LoadItems(stream, overWriteFields);
+        }
+
+        IJanusWatermarkImage IJanusControl.WatermarkImage
+        {
+            get
+            {
+                return this.WatermarkImage as IJanusWatermarkImage;
+            }
+        }
+
+        bool IJanusControl.Supports(ControlSupportedFeature feature)
+        {
+            switch (feature)
+            {
+                case ControlSupportedFeature.DropDownCalendars:
+                case ControlSupportedFeature.Exports:
+                case ControlSupportedFeature.ImageLists:
+                case ControlSupportedFeature.Layouts:
+                case ControlSupportedFeature.LayoutsVisualEditor:
+                case ControlSupportedFeature.RootFieldOwnerVisualEditor:
+                case ControlSupportedFeature.Styles:
+                case ControlSupportedFeature.Tooltips:
+                case ControlSupportedFeature.WatermarkImage:
+                case ControlSupportedFeature.AlphaBlending:
+                    return true;
+                case ControlSupportedFeature.Icons:
+                default:
+                    return false;
+
+            }
+        }
+
+        IJanusLayout IJanusControl.CreateLayoutFromStream(System.IO.Stream stream)
+        {
+            return Janus.Windows.TimeLine.TimeLineLayout.FromStream(stream);
+        }
+
+        IJanusLayout IJanusControl.CreateLayoutFromXMLReader(System.Xml.XmlReader xmlReader)
+        {
+            return Janus.Windows.TimeLine.TimeLineLayout.FromXMLReader(xmlReader);
+        }
+
+        IJanusLayout IJanusControl.CreateLayoutFromXMLString(string xmlString)
+        {
+            return Janus.Windows.TimeLine.TimeLineLayout.FromXMLString(xmlString);
+        }
+
+        Type IJanusControl.PredefinedFormatStyles
+        {
+            get
+            {
+                return typeof(Janus.Windows.TimeLine.PredefinedStyle);
+            }
+        }
+        /// <summary>
+        /// MultipleSortKeys is reported as unsupported, matching SortKeys returning null.
+        /// </summary>
+        bool IJanusFieldOwner.Supports(FieldOwnerSupportedFeature feature)
+        {
+            switch (feature)
+            {
+                case FieldOwnerSupportedFeature.DropDownCalendars:
+                case FieldOwnerSupportedFeature.FilterConditions:
+                case FieldOwnerSupportedFeature.FormatConditions:
+                case FieldOwnerSupportedFeature.GroupHeaderTotals:
+                case FieldOwnerSupportedFeature.Groups:
+                case FieldOwnerSupportedFeature.StoredFilters:
+                    return true;
+                case FieldOwnerSupportedFeature.MultipleSortKeys:
+                default:
+                    return false;
+            }
+        }
+
+        IJanusControl IJanusFieldOwner.Owner
+        {
+            get
+            {
+                return this;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.Fields
+        {
+            get
+            {
+                return this.fields;
+            }
+        }
+
+        IJanusFilterCondition IJanusFieldOwner.FilterCondition
+        {
+            get
+            {
+                return (IJanusFilterCondition)this.filterCondition;
+            }
+            set
+            {
+                this.FilterCondition = (Janus.Windows.TimeLine.IFilterCondition)value;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.FormatConditions
+        {
+            get
+            {
+                return this.formatConditions;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.GroupHeaderTotals
+        {
+            get
+            {
+                return groupHeaderTotals;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.Groups
+        {
+            get
+            {
+                return groups;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.SortKeys
+        {
+            get
+            {
+                return null;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.StoredFilterConditions
+        {
+            get
+            {
+                return storedFilters;
+            }
+        }
+
+        bool IJanusFieldOwner.HasChildren
+        {
+            get
+            {
+                // Fields are flat, with no child owners. Children is null rather than an empty
+                // list.
+                return false;
+            }
+        }
+
+        System.Collections.IList IJanusFieldOwner.Children
+        {
+            get
+            {
+                return null;
+            }
+        }
+
+        #region IJanusTimeLine interface
+
+        TimeLine JanusTimeLineDropDownAdapter.TimeLine
+        {
+            get
+            {
+                return this;
+            }
+        }
+
+        void JanusTimeLineDropDownAdapter.InvalidateWorkingTime()
+        {
+            base.Invalidate();
+        }
+
+        #endregion
+
+        /// <summary>
+        /// The UnmanagedCode assert covers only the creation of the TimeLineCalendar. If that
+        /// creation raises SecurityException, a plain Calendar is returned instead.
+        /// </summary>
+        private Calendar CreateDropDownCalendar()
+        {
+            System.Security.Permissions.SecurityPermission p;
+            p = new System.Security.Permissions.SecurityPermission(
+                System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
+            p.Assert();
+            try
+            {
+                return this.CreateTrustedCalendar();
+            }
+            catch (System.Security.SecurityException)
+            {
+                return new Calendar(this);
+            }
+            finally
+            {
+                // RevertAssert runs on success and on the fallback path alike, so the elevated
+                // permission never outlives this call.
+                System.Security.CodeAccessPermission.RevertAssert();
+            }
+        }
+
+        TimeLine JanusTimeLineEditorAdapter.TimeLine
+        {
+            get
+            {
+                return this;
+            }
+        }
+
+        private Calendar CreateTrustedCalendar()
+        {
+            return new TimeLineCalendar(this);
+        }
+
+        TimeLine JanusTimeLineAdapter.TimeLine
+        {
+            get
+            {
+                return this;
+            }
+        }
+
+        #region IJanusCalendarOwner interface
+
+        void IJanusCalendarOwner.OnDropListHide(bool cancel)
+        {
+            this.a(cancel);
+        }
+
+        #endregion
+
+        #region DropDown Events
+
+        [Description("Event fired when the drop-down Calendar is shown.")]
+        public event EventHandler DropDown
+        {
+            add
+            {
+                // Handlers live in the shared Events list under the yd key, so the event uses no
+                // field of its own.
+                base.Events.AddHandler(yd, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(yd, value);
+            }
+        }
+
+        /// <summary>
+        /// Method fired when the Drop Down is Showed
+        /// </summary>
+        protected virtual void OnCalendarDropDown(EventArgs e)
+        {
+            EventHandler tHandler;
+
+            // The handler is read into a local before the null check, so a handler removed in
+            // between cannot cause a null call.
+            tHandler = base.Events[yd] as EventHandler;
+            if (tHandler != null)
+                tHandler(this, e);
+        }
+
+        [Description("Event fired when the drop-down calendar is dismissed and disappears.")]
+        public event EventHandler CalendarCloseUp
+        {
+            add
+            {
+                base.Events.AddHandler(ye, value);
+            }
+            remove
+            {
+                base.Events.RemoveHandler(ye, value);
+            }
+        }
+
+        protected virtual void OnCalendarCloseUp(EventArgs e)
+        {
+
+            EventHandler tHandler;
+
+            tHandler = base.Events[ye] as EventHandler;
+            if (tHandler != null)
+            {
+                tHandler(this, e);
+            }
+        }
+
+        #endregion
+
+        /// <summary>
+        /// Process the key down messages when the focus zone is Items
+        /// </summary>
+        /// <param name="keys"></param>
+        private void ProcessItemsKey(Keys keys)
+        {
+            TimeLineRow trTarget = null;
+
+            // With an item focused but no row, the row is looked up from the top-left corner of
+            // the item's bounds. If none is found, no key is handled.
+            if (this.focusedRow == null && this.focusedItem != null)
+                this.focusedRow = a(focusedItem.akf.Location.X, focusedItem.akf.Location.Y);
+
+            if (this.focusedRow == null)
+                return;
+
+            switch (keys)
+            {
+                case Keys.Return:
+                    // key: Return
+                    if (this.focusedRow.RowType == RowType.Group)
+                    {
+                        // Each change to Expanded in this method is followed by t, H and
+                        // Invalidate in that order. Keep the three calls together.
+                        this.focusedRow.ItemGroup.Expanded = !this.focusedRow.ItemGroup.Expanded;
+
+                        t();
+                        H();
+                        Invalidate();
+                    }
+                    break;
+
+                case Keys.Subtract:
+                    // key: Subtract
+                    if (this.focusedRow.RowType == RowType.Group && this.focusedRow.c())
+                    {
+                        this.focusedRow.ItemGroup.Expanded = false;
+
+                        t();
+                        H();
+                        Invalidate();
+                    }
+                    break;
+
+                case Keys.Add:
+                    // key: Add
+                    if (this.focusedRow.RowType == RowType.Group && !this.focusedRow.c())
+                    {
+                        this.focusedRow.ItemGroup.Expanded = true;
+
+                        t();
+                        H();
+                        Invalidate();
+                    }
+                    break;
+
+                case Keys.Left:
+                    // key combo: Left (Arrow)
+                    if (this.focusedRow.RowType == RowType.Group)
+                    {
+                        if (this.focusedRow.c())
+                        {
+                            this.focusedRow.ItemGroup.Expanded = false;
+
+                            t();
+                            H();
+                            Invalidate();
+                        }
+                        else
+                        {
+                            // Left on a collapsed group moves focus to the previous group row and
+                            // clears the focused item.
+                            trTarget = this.GetPreviousGroup();
+                            if (trTarget == null)
+                                break;
+
+                            this.b(trTarget);
+                            this.focusedRow = trTarget;
+                            this.focusedItem = null;
+                            // b() is used as the row's position in visibleRows. Scrolling happens
+                            // only when that position is below h(), and it sets the scroll value
+                            // to exactly that position.
+                            if (trTarget.b() < base.n().h())
+                            {
+                                base.n().e(trTarget.b());
+                            }
+                        }
+                    }
+                    else
+                    {
+                        if (this.focusedItem == null)
+                            break;
+
+                        trTarget = this.GetPreviousGroup();
+
+                        this.a(trTarget, this.focusedItem.StartTime, this.focusedItem.ajl,
+                            this.focusedItem.d());
+                    }
+                    break;
+
+                case Keys.Right:
+                    // key combo: Right (Arrow)
+                    if (this.focusedRow.RowType == RowType.Group)
+                    {
+                        if (!this.focusedRow.c())
+                        {
+                            this.focusedRow.ItemGroup.Expanded = true;
+                            t();
+                            H();
+                            Invalidate();
+                        }
+                        else
+                        {
+                            // On an expanded group whose ItemGroup.a().a() is null, Right calls b
+                            // with firstDate and -1, -1, and focus does not move to another group.
+                            if (this.focusedRow.ItemGroup.a().a() == null)
+                            {
+                                this.b(this.focusedRow, this.firstDate,
+                                    -1, -1);
+                                break;
+                            }
+
+                            trTarget = this.GetNextGroup();
+                            if (trTarget == null)
+                                break;
+
+                            this.b(trTarget);
+                            this.focusedRow = trTarget;
+                            this.focusedItem = null;
+
+                            // Scrolls just enough to bring the target row into view. Example: h()
+                            // at 10, d() at 5 and a target at position 15 give 16 > 15, so e
+                            // receives 11.
+                            if (trTarget.b() + 1 > base.n().h() + base.n().d())
+                            {
+                                base.n().e(trTarget.b() + 1 - base.n().d());
+                            }
+                        }
+                    }
+                    else
+                    {
+                        if (this.focusedItem == null)
+                            break;
+
+                        trTarget = this.GetPreviousGroup();
+
+                        this.b(trTarget, this.focusedItem.StartTime, this.focusedItem.ajl,
+                            this.focusedItem.d());
+                    }
+                    break;
+
+                // Up and Down step between group rows only, skipping item rows, and always clear
+                // the focused item.
+                case Keys.Down:
+                    // key: Down 
+                    trTarget = this.GetNextGroup();
+                    if (trTarget == null)
+                        break;
+
+                    this.b(trTarget);
+                    this.focusedRow = trTarget;
+                    this.focusedItem = null;
+                    if (trTarget.b() + 1 > base.n().h() + base.n().d())
+                    {
+                        base.n().e(trTarget.b() + 1 - base.n().d());
+                    }
+                    break;
+
+                case Keys.Up:
+                    // key: Up 
+                    trTarget = this.GetPreviousGroup();
+                    if (trTarget == null)
+                        break;
+
+                    this.b(trTarget);
+                    this.focusedRow = trTarget;
+                    this.focusedItem = null;
+                    if (trTarget.b() < base.n().h())
+                    {
+                        base.n().e(trTarget.b());
+                    }
+                    break;
+
+            }
+        }
+
+        /// <summary>
+        /// Gets the next visible group (if any) or null.
+        /// </summary>
+        private TimeLineRow GetNextGroup()
+        {
+            // Scans forward from the position after the focused row. Returns null when nothing is
+            // focused or no later group row exists.
+            TimeLineRow trGroup = null;
+
+            if (this.focusedRow != null)
+            {
+                for (int i = focusedRow.b() + 1; i < this.visibleRows.Count; i++)
+                {
+                    trGroup = (TimeLineRow)this.visibleRows[i];
+                    if (trGroup.RowType == RowType.Group)
+                        return trGroup;
+                }
+            }
+            return null;
+        }
+
+        /// <summary>
+        /// Gets the previous visible group or null.
+        /// </summary>
+        private TimeLineRow GetPreviousGroup()
+        {
+            // Scans backward from the position before the focused row. Returns null at the top or
+            // when nothing is focused.
+            TimeLineRow trGroup = null;
+
+            if (this.focusedRow != null)
+            {
+                for (int i = focusedRow.b() - 1; i >= 0; i--)
+                {
+                    trGroup = (TimeLineRow)this.visibleRows[i];
+                    if (trGroup.RowType == RowType.Group)
+                        return trGroup;
+                }
+            }
+            return null;
+        }
+
+        /// <summary>
+        /// The base handler runs first, and a handler that sets Handled suppresses everything here.
+        /// </summary>
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            base.OnKeyDown(e);
+            if (e.Handled) return;
+
+            // In the Items zone with a focused row or item, every key goes to ProcessItemsKey, and
+            // the tier-range movement below is skipped.
+            if (aj() == FocusZone.Items)
+            {
+                if (this.focusedRow != null || this.focusedItem != null)
+                {
+                    this.ProcessItemsKey(e.KeyData);
+                    return;
+                }
+            }
+
+            // manage the up/down/left/right keys on the selected time range of the tiers
+            if (rangeAnchor != System.DateTime.MinValue)
+            {
+                TimeSpan tSpan = TimeSpan.Zero;
+
+                switch (e.KeyData)
+                {
+                    case Keys.Left:
+                    case Keys.Down:
+                        tSpan = new TimeSpan(0, 0, -this.e(true));
+                        break;
+
+                    case Keys.Right:
+                    case Keys.Up:
+                        tSpan = new TimeSpan(0, 0, this.e(false));
+                        break;
+                }
+
+                if (tSpan != TimeSpan.Zero)
+                {
+                    DateTime tStartTime = rangeAnchor.Add(tSpan);
+                    // The new range starts at the shifted anchor and lasts a(start, false)
+                    // seconds. Example: an anchor at 9:00 and a forward step of 3600 give a start
+                    // of 10:00.
+                    DateTime tEndTime = tStartTime.AddSeconds(this.a(tStartTime, false));
+
+                    this.rangeAnchor = tStartTime;
+
+                    // When the new range starts before firstDate, the view jumps so the range
+                    // start becomes FirstDate. When it ends at or after lastDate, the view
+                    // advances by one forward step.
+                    if (tStartTime < this.firstDate)
+                    {
+                        this.FirstDate = tStartTime;
+                    }
+                    else
+                        if (tEndTime >= this.lastDate)
+                    {
+                        this.FirstDate = this.firstDate.AddSeconds(this.e(false));
+                    }
+                    this.selectedRange.Start = tStartTime;
+                    this.selectedRange.End = tEndTime;
+                    base.Invalidate();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Bare arrow keys are declared input keys so they reach OnKeyDown instead of being used
+        /// for focus navigation. Alt+arrows are not listed and arrive through ProcessDialogKey.
+        /// </summary>
+        protected override bool IsInputKey(Keys keyData)
+        {
+            if (keyData == Keys.Down || keyData == Keys.Up || keyData == Keys.Left || keyData == Keys.Right)
+            {
+                return true;
+            }
+            return base.IsInputKey(keyData);
+        }
+
+        /// <summary>
+        /// When editing is allowed, the drop-down calendar handles dialog keys first, except Tab
+        /// while the calendar has focus. Tab closes any nested drop-down and then the calendar
+        /// itself.
+        /// </summary>
+        protected override bool ProcessDialogKey(Keys keyData)
+        {
+
+            if (this.allowEdit)
+            {
+                if (this.calendarFocused && keyData == Keys.Tab)
+                {
+                    if (this.allowEdit)
+                    {
+                        if (this.dropDownCalendar.pr != null && this.dropDownCalendar.pr.tq)
+                        {
+                            this.dropDownCalendar.pr.UnDrop(false);
+                        }
+                        this.dropDownCalendar.UnDrop(false);
+                    }
+                }
+                else
+                {
+                    // A true result means the calendar consumed the key, and none of the handling
+                    // below runs.
+                    if (this.dropDownCalendar.a(keyData))
+                    {
+                        return true;
+                    }
+                }
+            }
+
+            // Check for F2 or ENTER
+            if (keyData == (Keys.F2) || keyData == (Keys.Enter))
+            {
+                // In-place editing starts only with exactly one selection, and only when that
+                // selection is an item rather than another kind of selected element. editingItem
+                // is set and ak runs even when editing is not allowed.
+                if (this.selectedItems.Count == 1 && selectedItems[0].ItemType == ItemType.TimeLineItem)
+                {
+                    editingItem = selectedItems[0].Item;
+                    this.ak();
+
+                    if (AllowEdit && this.t(this.editingItem))
+                    {
+                        this.itemEditor = new ItemTextEditor(this, this.editingItem, this.useDefaultMenu);
+                        this.Controls.Add(itemEditor);
+
+                        Rectangle rect = this.editingItem.akf;
+                        rect = RectangleHelper.a(rect);
+                        // The editor is clipped to the client area. Example: a left gutter of 50
+                        // and an item starting at 20 give a delta of 30, so the width shrinks by
+                        // 30 and X becomes 50. The it and iu flags record which edge was cut.
+                        int leftGutter = this.f(this.ClientRectangle.Left);
+                        if (rect.X < leftGutter)
+                        {
+                            int majorDelta = leftGutter - rect.X;
+                            this.itemEditor.it = false;
+                            rect.Width -= majorDelta;
+                            rect.X = leftGutter;
+                        }
+                        if (rect.Right > this.ClientRectangle.Right)
+                        {
+                            int minorDelta = rect.Right - this.ClientRectangle.Right;
+                            this.itemEditor.iu = false;
+                            rect.Width -= minorDelta;
+                        }
+                        itemEditor.Bounds = rect;
+                    }
+                }
+            }
+            else if (keyData == (Keys.Tab) && this.calendarFocused)
+            {
+                this.ae();
+                return true;
+            }
+
+            // F2 and Enter are not consumed above and still reach base.ProcessDialogKey. Only
+            // Alt+arrow keys with an active anchor return true below.
+            TimeSpan span = TimeSpan.Zero;
+
+            switch (keyData)
+            {
+                case (Keys.Alt | Keys.Left):
+                case (Keys.Alt | Keys.Down):
+                    span = new TimeSpan(0, 0, -this.e(true));
+                    break;
+                case (Keys.Alt | Keys.Up):
+                case (Keys.Alt | Keys.Right):
+                    span = new TimeSpan(0, 0, this.e(false));
+                    break;
+                default:
+                    break;
+            }
+
+            // Alt+arrows resize the selected range around rangeAnchor instead of moving it.
+            // Nothing happens while rangeAnchor is DateTime.MinValue, which marks "no range".
+            if (span != TimeSpan.Zero && rangeAnchor != System.DateTime.MinValue)
+            {
+                DateTime tStartTime = this.selectedRange.Start;
+                DateTime tEndTime = this.selectedRange.End;
+
+                // Forward step. If the range lies before the anchor (its start is not the anchor),
+                // the start moves forward and the end is reset to the anchor plus the step.
+                // Otherwise the end grows by the step.
+                if (span > TimeSpan.Zero)
+                {
+                    if (tStartTime != rangeAnchor)
+                    {
+                        tStartTime = tStartTime.Add(span);
+                        tEndTime = rangeAnchor.Add(span);
+                    }
+                    else
+                    {
+                        tEndTime = tEndTime.Add(span);
+                    }
+                }
+                else
+                {
+                    // Backward step. The end moves back. Once it reaches or passes the anchor, the
+                    // start moves back instead and the end is recomputed from the anchor.
+                    tStartTime = this.selectedRange.Start;
+                    tEndTime = this.selectedRange.End.Add(span);
+                    if (tEndTime <= rangeAnchor)
+                    {
+                        tStartTime = tStartTime.Add(span);
+                        tEndTime = rangeAnchor.Add(-span);
+                    }
+                }
+
+                // Scrolls only as far as needed. A start before firstDate becomes the new
+                // FirstDate. An end at or past lastDate advances FirstDate by one forward step.
+                if (tStartTime < this.firstDate)
+                {
+                    this.FirstDate = tStartTime;
+                }
+                else
+                    if (tEndTime >= this.lastDate)
+                {
+                    this.FirstDate = this.firstDate.AddSeconds(this.e(false));
+                }
+
+                this.selectedRange.Start = tStartTime;
+                this.selectedRange.End = tEndTime;
+                // Only the region returned by BottomTier.a() is repainted, unlike the bare-arrow
+                // path, which invalidates the whole control.
+                base.Invalidate(this.BottomTier.a());
+                return true;
+            }
+
+            return base.ProcessDialogKey(keyData);
+        }
+    }
+}

@@ -1,0 +1,366 @@
+Imports FenriLio
+Imports FenriLio.Functions.DataFormat
+Imports SRBusinessLogic
+Imports FenriLio.Functions
+Imports FenriLio.Functions.Dates
+Imports TalneVio.[Global].Functions.Misc
+
+Partial Public Class FullCalculatorView
+    Inherits CalculatorView
+
+    ''' <summary>
+    ''' Late-bound, so the argument must be a control that has ReadOnly and BackColor properties, or
+    ''' this fails at run time.
+    ''' </summary>
+    Private Sub SetEnabled(ByVal txt As Object)
+        txt.ReadOnly = False
+        txt.BackColor = Color.White
+    End Sub
+
+#Region " OptLoanAmount-LTV Logic "
+    ''' <summary>
+    ''' Only one of loan amount and LTV is editable at a time. The checked option's field is opened
+    ''' for input, and the other field is locked and derived from it.
+    ''' </summary>
+    Private Sub optLoanAmount_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optLoanAmount.Checked = True Then
+            SetEnabled(txtLoanAmount)
+            SetDisabled(txtLTV)
+            CalculateLTV(sender, e)
+        ElseIf optLTV.Checked = True Then
+            SetDisabled(txtLoanAmount)
+            SetEnabled(txtLTV)
+            CalculateLoanAmount(sender, e)
+        End If
+    End Sub
+#End Region
+#Region " LoanAmount-LTV Logic "
+    ''' <summary>
+    ''' Payment is recalculated before LTV, from the same new loan amount.
+    ''' </summary>
+    Private Sub txtLoanAmount_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculatePI(sender, e)
+        CalculateLTV(sender, e)
+    End Sub
+
+#End Region
+
+#Region " EffectiveGrossIncome Logic "
+    ''' <summary>
+    ''' Management expense dollars are updated before NOI is recalculated.
+    ''' </summary>
+    Private Sub txtEffectiveGrossIncome_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateManagementExpenseDollars(sender, e)
+        CalculateNOI(sender, e)
+    End Sub
+#End Region
+
+#Region " TotalExpenses Logic "
+    Private Sub txtTotalReserveAndExpenses_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateNOI(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI MonthlyPI-AnnualPI Logic "
+    Private Sub txtROIMonthlyPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROIAnnualPI = False And Val(txtROIMonthlyPI.Value & "") = 0 = False And Val(txtROIAnnualPI.Value & "") = 0 = True Then
+            Dim strValue As String
+
+            strValue = SRBLFinancialCalculations.CalculateAnnualPandI(CStr(txtROIMonthlyPI.Value))
+            ' Val stops at the first character it does not recognise, so formatting must be
+            ' stripped first. For example, Val("$1,200") gives 0.
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            ' Assigning only when the number differs keeps these linked fields from resetting each
+            ' other in an endless ValueChanged loop.
+            If Val(txtROIAnnualPI.Value) <> Val(strValue) Then
+                txtROIAnnualPI.Value = Val(strValue)
+            End If
+        End If
+
+    End Sub
+    Private Sub txtROIAnnualPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Skipped while the user is typing in the monthly field, so the annual-to-monthly update
+        ' never overwrites that input.
+        If GetActiveControl(Me) Is txtROIMonthlyPI = False Then
+            Dim strValue As String
+
+            strValue = SRBLFinancialCalculations.CalculateMonthlyPandI(CStr(txtROIAnnualPI.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROIMonthlyPI.Value) <> Val(strValue) Then
+                txtROIMonthlyPI.Value = Val(strValue)
+            End If
+        End If
+        ' Runs even when the monthly field was not rewritten, so net cash return always follows
+        ' annual P&I.
+        CalculateNetCashReturn(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Closing Cost Dollars Logic "
+    Private Sub CalculateClosingCostDollars(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Closing cost dollars and closing cost percent are derived from each other, and both use
+        ' the purchase price. Each one skips the field that currently has focus, so the figure
+        ' being typed wins.
+        If GetActiveControl(Me) Is txtROIClosingCostDollars = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateClosingCostDollars(CStr(txtROIClosingCostPercent.Value), CStr(txtROIPurchasePrice.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROIClosingCostDollars.Value) <> Val(strValue) Then
+                txtROIClosingCostDollars.Value = Val(strValue)
+            End If
+        End If
+        ' Total cost changes with closing costs, so the chain continues whether or not this field
+        ' was rewritten.
+        CalculateROITotalCost(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Closing Cost Percent Logic "
+    Private Sub CalculateClosingCostPercent(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROIClosingCostPercent = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateClosingCostPercent(CStr(txtROIClosingCostDollars.Value), CStr(txtROIPurchasePrice.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROIClosingCostPercent.Value) <> Val(strValue) Then
+                txtROIClosingCostPercent.Value = Val(strValue)
+            End If
+        End If
+        CalculateROITotalCost(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Total Cost Logic "
+    Private Sub CalculateROITotalCost(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROITotalCost = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateAddition(CStr(txtROIPurchasePrice.Value), CStr(txtROIClosingCostDollars.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROITotalCost.Value) <> Val(strValue) Then
+                txtROITotalCost.Value = Val(strValue)
+            End If
+        End If
+        ' Cash investment uses total cost, so it is recalculated next.
+        CalculateCashInvestment(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Total Cash Investment Logic "
+    Private Sub CalculateCashInvestment(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Both investment fields always receive the same value. The update is skipped if either
+        ' one has focus.
+        If GetActiveControl(Me) Is txtROITotalCashInvestment1 = False And GetActiveControl(Me) Is txtROITotalCashInvestment2 = False Then
+            Dim strValue As String
+            ' The arguments go in as total cost, then loan amount. Their order matters for a
+            ' subtraction.
+            strValue = SRBLFinancialCalculations.CalculateSubtraction(CStr(txtROITotalCost.Value), CStr(txtROILoanAmount.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROITotalCashInvestment1.Value) <> Val(strValue) Then
+                txtROITotalCashInvestment1.Value = Val(strValue)
+            End If
+            If Val(txtROITotalCashInvestment2.Value) <> Val(strValue) Then
+                txtROITotalCashInvestment2.Value = Val(strValue)
+            End If
+        End If
+        ' Cash-on-cash and principal reduction both depend on the investment just written.
+        ' Principal reduction then triggers ROI.
+        CalculateCashOnCash(sender, e)
+        CalculatePrincipalReduction(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI NetCashReturn Logic "
+    Private Sub CalculateNetCashReturn(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROINetCashReturnYear1 = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateNetCashReturn(CStr(txtROINOI.Value), CStr(txtROIMonthlyPI.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROINetCashReturnYear1.Value) <> Val(strValue) Then
+                txtROINetCashReturnYear1.Value = Val(strValue)
+            End If
+        End If
+        ' Cash-on-cash is recalculated here as well because it also depends on net cash return.
+        ' Total cash return, and through it ROI, comes after.
+        CalculateCashOnCash(sender, e)
+        CalculateTotalCashReturn(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Total Cash Return Logic "
+    Private Sub CalculateTotalCashReturn(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROITotalCashReturnYear1 = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateTotalCashReturn(CStr(txtROINetCashReturnYear1.Value), CStr(txtROIPrincipalReduction.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROITotalCashReturnYear1.Value) <> Val(strValue) Then
+                txtROITotalCashReturnYear1.Value = Val(strValue)
+            End If
+        End If
+        ' ROI is recalculated last because it reads the total cash return written just above.
+        CalculateROI(sender, e)
+    End Sub
+#End Region
+
+#Region " ROI Cash on Cash Logic "
+    Private Sub CalculateCashOnCash(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtCashOnCash = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateCashOnCash(CStr(txtROITotalCashInvestment1.Value), CStr(txtROINetCashReturnYear1.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtCashOnCash.Value) <> Val(strValue) Then
+                txtCashOnCash.Value = Val(strValue)
+            End If
+        End If
+
+    End Sub
+#End Region
+
+#Region " ROI ROI Logic "
+    Private Sub CalculateROI(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROI = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateROI(CStr(txtROITotalCashInvestment1.Value), CStr(txtROITotalCashReturnYear1.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROI.Value) <> Val(strValue) Then
+                txtROI.Value = Val(strValue)
+            End If
+        End If
+
+    End Sub
+#End Region
+
+#Region " ROI Principal Reduction Logic "
+    Private Sub CalculatePrincipalReduction(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtROIPrincipalReduction = False Then
+            Dim strValue As String
+            ' The amortization combo's text is passed unchanged, including the "I/O" entry.
+            strValue = SRBLFinancialCalculations.CalculatePrincipalReduction(CStr(txtInterestRate.Value), cmbAmortization.Text, CStr(txtROILoanAmount.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtROIPrincipalReduction.Value) <> Val(strValue) Then
+                txtROIPrincipalReduction.Value = Val(strValue)
+            End If
+        End If
+        ' ROI also depends on principal reduction, so it is refreshed after every change here.
+        CalculateROI(sender, e)
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Requires propfin to be set, because the reserve form receives the current record and the
+    ''' replacement reserve field.
+    ''' </summary>
+    Private Sub cmdReplacementReserve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplacementReserve.Click
+        ReplacementReservesForm.OpenForm(Me, propfin, txtReplacementReserve)
+    End Sub
+
+#Region "ROI DATA"
+    ''' <summary>
+    ''' These handlers copy the main figures into the ROI section. The comparison prevents a
+    ''' redundant change event when the values already match.
+    ''' </summary>
+    Private Sub txtPrice_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If txtROIPurchasePrice.Value <> txtPrice.Value Then txtROIPurchasePrice.Value = txtPrice.Value
+    End Sub
+    Private Sub txtLoanAmount_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+        If txtROILoanAmount.Value <> txtLoanAmount.Value Then txtROILoanAmount.Value = txtLoanAmount.Value
+    End Sub
+    Private Sub txtNOIAfterRR_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If txtROINOI.Value <> txtNOIAfterRR.Value Then txtROINOI.Value = txtNOIAfterRR.Value
+    End Sub
+    Private Sub txtAnnualPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If txtROIAnnualPI.Value <> txtAnnualPI.Value Then txtROIAnnualPI.Value = txtAnnualPI.Value
+    End Sub
+#End Region
+
+#Region "BUTTONS"
+#Region "Save - Fills PropertyFinancials Object"
+    ''' <summary>
+    ''' Copies every input into propfin, which must already be assigned. Fields whose value is
+    ''' derived are stored as the marker "CALCULATED" rather than as a number.
+    ''' </summary>
+    Private Sub FillPropertyFinancialObject()
+        ' This view always stores the fixed calculator type 2.
+        propfin.PropertyFinancialsCalculatorType = 2
+        propfin.PropertyFinancialsRentalIncome = txtRentalIncome.Value
+        propfin.PropertyFinancialsOtherIncome = txtOtherIncome.Value
+        propfin.PropertyFinancialsVacancyPercent = txtVacancyPercent.Value
+        propfin.PropertyFinancialsVacancyDollars = txtVacancyDollars.Value
+        ' A read-only field means its value was computed, so the marker is stored instead of the
+        ' number.
+        If txtEffectiveGrossIncome.ReadOnly = True Then
+            propfin.PropertyFinancialsEffectiveGrossIncome = "CALCULATED"
+        Else
+            propfin.PropertyFinancialsEffectiveGrossIncome = txtEffectiveGrossIncome.Value
+        End If
+        propfin.PropertyFinancialsManagementExpensePercent = txtManagementExpensePercent.Value
+        propfin.PropertyFinancialsManagementExpenseDollars = txtManagementExpenseDollars.Value
+        propfin.PropertyFinancialsOtherExpenses = txtOtherExpenses.Value
+        propfin.PropertyFinancialsReserveExpenses = txtReplacementReserve.Value
+        If txtTotalReserveAndExpenses.ReadOnly = True Then
+            propfin.PropertyFinancialsTotalExpenses = "CALCULATED"
+        Else
+            propfin.PropertyFinancialsTotalExpenses = txtTotalReserveAndExpenses.Value
+        End If
+        propfin.PropertyFinancialsNOIAfterRR = txtNOIAfterRR.Value
+        propfin.PropertyFinancialsNOIBeforeRR = txtNOIBeforeRR.Value
+        ' Exactly one of price and cap rate is stored as a number, depending on the selected
+        ' option. If neither option is checked, both record fields keep their previous values.
+        If optPrice.Checked = True Then
+            propfin.PropertyFinancialsPurchasePrice = txtPrice.Value
+            propfin.PropertyFinancialsCapRate = "CALCULATED"
+        ElseIf optCapRate.Checked = True Then
+            propfin.PropertyFinancialsPurchasePrice = "CALCULATED"
+            propfin.PropertyFinancialsCapRate = txtCapRate.Value
+        End If
+        ' Loan amount and LTV follow the same rule as price and cap rate.
+        If optLoanAmount.Checked = True Then
+            propfin.PropertyFinancialsLoanAmount = txtLoanAmount.Value
+            propfin.PropertyFinancialsLTV = "CALCULATED"
+        ElseIf optLTV.Checked = True Then
+            propfin.PropertyFinancialsLoanAmount = "CALCULATED"
+            propfin.PropertyFinancialsLTV = txtLTV.Value
+        End If
+        propfin.PropertyFinancialsTerm = txtTerm.Value
+        ' The interest-only choice "I/O" is stored as amortization "0". Any other text is stored
+        ' unchanged.
+        If cmbAmortization.Text = "I/O" Then
+            propfin.PropertyFinancialsAmort = "0"
+        Else
+            propfin.PropertyFinancialsAmort = cmbAmortization.Text
+        End If
+        propfin.PropertyFinancialsInterestRate = txtInterestRate.Value
+        propfin.PropertyFinancialsROI_PurchasePrice = txtROIPurchasePrice.Value
+        propfin.PropertyFinancialsROI_ClosingCostPercent = txtROIClosingCostPercent.Value
+        propfin.PropertyFinancialsROI_ClosingCostDollars = txtROIClosingCostDollars.Value
+        propfin.PropertyFinancialsROI_LoanAmount = txtROILoanAmount.Value
+        propfin.PropertyFinancialsROI_NOI = txtROINOI.Value
+        ' Only the ROI inputs are copied. The derived ROI results are not stored.
+        propfin.PropertyFinancialsROI_MonthlyPI = txtROIMonthlyPI.Value
+        propfin.MarkToSave = chkPropertyFinancialMarkToSave.Checked
+        ' A zero unique code is treated as a new record and gets the "entered" stamps. Otherwise
+        ' the "modified" stamps are set.
+        If Val(propfin.PropertyFinancialsUC) = 0 Then
+            propfin.PropertyFinancialsDateTimeEntered = GetNow("")
+            propfin.PropertyFinancialsWhoEnteredUserLogin_FK = CurrentUserID
+        Else
+            propfin.PropertyFinancialsDateTimeModified = GetNow("")
+            propfin.PropertyFinancialsWhoModifiedUserLogin_FK = CurrentUserID
+        End If
+    End Sub
+#End Region
+
+#Region "Mark Calculator To Save"
+    ''' <summary>
+    ''' Any change to an input field or option ticks the save box. The ROI input fields are in this
+    ''' list too, and FillPropertyFinancialObject copies the box into MarkToSave.
+    ''' </summary>
+    Private Sub ActivatePropertyFinancialSave(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+txtRentalIncome.ValueChanged, txtVacancyPercent.ValueChanged, txtOtherIncome.ValueChanged, txtManagementExpensePercent.ValueChanged, txtManagementExpenseDollars.ValueChanged, txtOtherExpenses.ValueChanged, txtReplacementReserve.ValueChanged, txtVacancyDollars.ValueChanged, txtPrice.ValueChanged, optPrice.CheckedChanged, optCapRate.CheckedChanged, txtCapRate.ValueChanged, txtLoanAmount.ValueChanged, optLoanAmount.CheckedChanged, txtLTV.ValueChanged, optLTV.CheckedChanged, txtTerm.ValueChanged, cmbAmortization.TextChanged, _
+txtInterestRate.ValueChanged, txtROIPurchasePrice.ValueChanged, txtROIClosingCostPercent.ValueChanged, txtROIClosingCostDollars.ValueChanged, txtROILoanAmount.ValueChanged, txtROINOI.ValueChanged, txtROIMonthlyPI.ValueChanged
+        chkPropertyFinancialMarkToSave.Checked = True
+    End Sub
+#End Region
+
+#End Region
+
+
+End Class

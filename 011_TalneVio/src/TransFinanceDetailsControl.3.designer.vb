@@ -1,0 +1,4 @@
+Partial Class TransFinanceDetailsControl
+    Inherits System.Windows.Forms.UserControl
+
+End Class

@@ -1,0 +1,71 @@
+Imports System.Data.SqlClient
+Imports TalneVio.Global
+Imports SRCustomControls
+Imports ZallaLix.clsGeneral
+Public Class frmAdminActionTypes
+    Inherits SRForm
+
+    Private Admin As New ZallaLix.clsAdmin
+    Private teamucs As String
+
+
+    ''' <summary>
+    ''' When no team value is given, ActionPlan.OpenForm receives an empty string.
+    ''' </summary>
+    Public Shared Sub OpenForm(Optional ByVal teamucs As String = "")
+
+        Dim obj As New frmAdminActionTypes
+        obj.teamucs = teamucs
+        TalneVioApp.MainForm.DisplayDialogForm(obj)
+
+    End Sub
+
+    ''' <summary>
+    ''' Picking any option opens that plan and closes this dialog at once, with no confirm step. The
+    ''' other three options work the same way with their own deal type.
+    ''' </summary>
+    Private Sub optBrokerage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBrokerage.CheckedChanged
+
+
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Brokerage, teamucs)
+        Me.Close()
+        Me.Dispose()
+
+    End Sub
+
+    Private Sub optContacts_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optContacts.CheckedChanged
+
+
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Contact, teamucs)
+        Me.Close()
+        Me.Dispose()
+
+    End Sub
+    Private Sub optFinancing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFinancing.CheckedChanged
+
+
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Financing, teamucs)
+        Me.Close()
+        Me.Dispose()
+
+    End Sub
+
+    Private Sub optLeasing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLeasing.CheckedChanged
+
+
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Leasing, teamucs)
+        Me.Close()
+        Me.Dispose()
+
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+
+
+        Me.Close()
+        Me.Dispose()
+
+    End Sub
+
+
+End Class

@@ -1,0 +1,476 @@
+Imports SRCustomControls
+Imports SRBusinessLogic
+Imports ZallaLix.clsReportCriteria
+Imports TalneVio.[Global].Functions
+Imports System.IO.Path
+Imports System.Environment
+Imports Janus.Windows.EditControls
+
+Partial Public Class frmReportWizard
+    Inherits SRForm
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+#Region "Status"
+    Sub LoadDealStatus()
+        'Populates Status combo & type, depending on which buttons were selected from previous screen
+        '(brokerage, financing, leasing, which determine which of the statuses we get)
+        Dim strType As String = ""
+
+        ' This builds a quoted list for the IN clause. For example, brokerage plus leasing gives
+        ' "'BrokerageDeal', 'LeasingDeal'".
+        If myReportCriteria.brokerageSelected Then
+            strType = "'BrokerageDeal'"
+        End If
+        If myReportCriteria.financingSelected Then
+            strType = IIf(Len(strType) > 0, strType & ", 'FinancingDeal'", "'FinancingDeal'")
+        End If
+        If myReportCriteria.leasingSelected Then
+            strType = IIf(Len(strType) > 0, strType & ", 'LeasingDeal'", "'LeasingDeal'")
+        End If
+        ' With no transaction type selected, all three types are used, so the IN list below is
+        ' never empty. An empty IN () would not be valid SQL.
+        If strType = "" Then strType = "'LeasingDeal', 'FinancingDeal', 'BrokerageDeal'"
+
+        Dim intCounter As Integer
+        ' Include? starts as 0, so every status loads unchecked. HiddenUC carries the key for the
+        ' checked rows.
+        Dim mySQL As String = "SELECT CAST (0 AS bit) AS [Include?], StatusUC as HiddenUC, " & _
+        "StatusDescription as Status, " & _
+        "StatusType as Type " & _
+       "FROM tblStatus " & _
+        "WHERE StatusType IN ( " & strType & ") " & _
+        " ORDER BY StatusType, StatusOrder"
+        dtStatus = Data.GetDataTable(mySQL, False)
+        ' For changed from:
+        dtStatusChangedTo = Data.GetDataTable(mySQL, False)
+
+        GridEx.FillGridExWithDataTable(grdStatus, dtStatus, True, False, True, True, False, True)
+        GridEx.FillGridExWithDataTable(grdstatusChangedTo, dtStatusChangedTo, True, False, True, True, False, True)
+
+        If dtStatus.Rows.Count > 0 Then
+            For intCounter = 0 To dtStatus.Rows.Count - 1
+                'Remove 'Deal' from type
+                dtStatus.Rows(intCounter).Item("Type") = Replace(CType(dtStatus.Rows(intCounter).Item("Type"), String), "Deal", "")
+                ' Both tables are indexed by the same counter, so the two queries must keep
+                ' returning the same rows in the same order. Replace drops every "Deal" in the
+                ' value, so "BrokerageDeal" shows as "Brokerage".
+                dtStatusChangedTo.Rows(intCounter).Item("Type") = Replace(CType(dtStatusChangedTo.Rows(intCounter).Item("Type"), String), "Deal", "")
+            Next
+        End If
+
+        frameTransactionType.Visible = True
+        lblStatus.Text = "Transaction Status"
+        lblStatusChangedTo.Text = "Status Changed To"
+        lblType.Text = "Property Type"
+        lblStatusCommentForProp.Visible = True
+        grpStatus.Visible = True
+        'default date range
+        cmbStatusChangedDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
+        cmbCurrentStatusChangedDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
+        cmbExpectedClosingDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
+    End Sub
+
+    Private Sub RefreshResidentialCommercial(ByVal residential As Boolean)
+
+        Dim mySQL As String
+        If residential Then 'if residential then
+            'display only residential types (1)
+            mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropertyClassificationUC as HiddenUC, PropertyClassificationType as Type FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK = " & 1
+        Else 'if commercial then
+            'display only commercial types (2 & 3)
+            mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropertyClassificationUC as HiddenUC, PropertyClassificationType as Type FROM tblPropertyClassification WHERE NOT PropertyClassTypeUC_FK = " & 1
+        End If
+        ' Executive summary replaces either filter above and lists every classification.
+        If myReportCriteria.reportMode = eReportMode.ExecutiveSummary Then
+            'EXECUTIVE SUMMARY OPTIONS
+            ' Fetch Proprty Type from DB.
+            mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropertyClassificationUC as HiddenUC, PropertyClassificationType as Type FROM tblPropertyClassification"
+        End If
+        dtTypes = Data.GetDataTable(mySQL, False)
+
+        GridEx.FillGridExWithDataTable(grdTypes, dtTypes, True, False, True, True, False, True)
+
+        ' House type filters apply only to residential. For commercial the grid and its buttons
+        ' are hidden, and dtPropHouseTypes keeps whatever it last held.
+        If residential Or (residential And myReportCriteria.reportMode = eReportMode.ExecutiveSummary) Then
+            'show residential options
+            lblHouseTypes.Visible = True
+            grdHouseTypes.Visible = True
+            cmdCheckAllHouseTypes.Visible = True
+            cmdUncheckAllHouseTypes.Visible = True
+            lblHouseTypes.Text = "Residential House Types"
+            mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropHouseTypeUC as HiddenUC, PropHouseType as Type FROM tblPropHouseType "
+            dtPropHouseTypes = Data.GetDataTable(mySQL, False)
+            GridEx.FillGridExWithDataTable(grdHouseTypes, dtPropHouseTypes, True, False, True, True, False, True)
+        Else
+            lblHouseTypes.Visible = False
+            grdHouseTypes.Visible = False
+            cmdCheckAllHouseTypes.Visible = False
+            cmdUncheckAllHouseTypes.Visible = False
+        End If
+
+        ' 1 and 2 match the IIf in DetermineNextTab's Brochure case, which compares against this
+        ' value to decide whether to reload.
+        If residential Then
+            previousrescomtype = 1
+        Else
+            previousrescomtype = 2
+        End If
+
+    End Sub
+#End Region
+
+    Private Sub grdTypes_EditingCell(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.EditingCellEventArgs) Handles grdTypes.EditingCell
+
+        'only allow boolean data to be edited & only on buttons/checkboxes mapping to field next to items in list
+        'of Properties/People/Presentations/Additional Options
+        'user should only be able to check/uncheck (edit) the option, otherwise this is a read only datagrid
+        If e.Column.Caption <> "Include?" Then
+            e.Cancel = True
+        End If
+
+    End Sub
+
+    Private Sub grdStatus_EditingCell(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.EditingCellEventArgs)
+        'only allow boolean data to be edited & only on buttons/checkboxes mapping to field next to items in list
+        'of Properties/People/Presentations/Additional Options
+        'user should only be able to check/uncheck (edit) the option, otherwise this is a read only datagrid
+        If e.Column.Caption <> "Include?" Then
+            e.Cancel = True
+        End If
+
+    End Sub
+
+    Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNext.Click
+        Dim NextTab As Integer
+
+        If uiTabReportControl.SelectedTab.Index = eReportTabs.Photos Then
+            Dim NumberOfPhotosAllowed As Integer
+            ' The photo limit depends on the report: 4 for residential, 3 otherwise.
+            If myReportCriteria.isResidential Then
+                NumberOfPhotosAllowed = 4
+            Else
+                NumberOfPhotosAllowed = 3
+            End If
+            ' A True result means more than the allowed number of photos are checked. Exit Sub
+            ' then keeps the user on Photos without saving or moving on.
+            If GridEx.CheckNumberOfCheckedInGridex(grdPhotos, "HiddenUC", "Include?", NumberOfPhotosAllowed) = True Then
+                MsgBox("You selected too many photos - the maximum number of photos allowed is " & NumberOfPhotosAllowed & ".")
+                Exit Sub
+            End If
+        End If
+
+        ' The button caption doubles as the wizard state. SetTab renames it "Finish" on the Finish
+        ' tab, so renaming "Next -->" anywhere would send every click to FinishReport.
+        If cmdNext.Text = "Next -->" Then
+            ' loop to next tab
+            If Len(myReportCriteria.TabSet) > 0 Then
+                NextTab = DetermineNextTabFromSet(uiTabReportControl.SelectedTab.Index)
+            Else
+                NextTab = DetermineNextTab(uiTabReportControl.SelectedTab.Index)
+            End If
+
+            ' The current tab is saved before SetTab moves the selection, because SaveTab is
+            ' passed the index that is still selected.
+            SaveTab(uiTabReportControl.SelectedTab.Index)
+            SetTab(NextTab)
+            LoadTab(NextTab)
+        Else
+            'finish was clicked on final tab, options
+            FinishReport()
+
+        End If
+    End Sub
+
+    Private Sub SetTab(ByVal num As eReportTabs)
+        ' sets current tab to next tab
+        ' detects if enabled
+        ' sets focus on tab name
+        On Error Resume Next
+        ' PreviousTab is read before SelectedIndex changes, so it holds the tab being left.
+        PreviousTab = uiTabReportControl.SelectedTab.Index
+        uiTabReportControl.SelectedIndex = num
+        uiTabReportControl.Focus()
+
+        'Next & Finish Buttons
+        If num = eReportTabs.Finish Then
+            cmdFinish.Visible = False
+            cmdNext.Text = "Finish"
+        Else
+            cmdFinish.Visible = True
+            cmdNext.Visible = True
+            cmdNext.Text = "Next -->"
+        End If
+
+        ' Previous Button
+        If Len(myReportCriteria.TabSet) > 0 Then
+            ' arrTabs must already be split from TabSet. With a tab set, only the first listed tab
+            ' disables Previous.
+            If num = arrTabs(0) Then
+                cmdPrevious.Enabled = False
+            Else
+                cmdPrevious.Enabled = True
+            End If
+        Else
+            If num = eReportTabs.Properties Then
+                cmdPrevious.Enabled = False
+            ElseIf num = eReportTabs.Brochure And myReportCriteria.reportMode = eReportMode.PropertyWithPerformance Then
+                cmdPrevious.Enabled = False
+            ElseIf HoldReportType = eReportType.PropertyWithCommentsPhotos Or myReportCriteria.reportType = eReportType.CoverPresentation Then
+                ' For photo and cover reports, Previous is enabled only on Finish and only when
+                ' photos exist, since that is the one case where DeterminePreviousTab returns
+                ' Photos.
+                If grdPhotos.RowCount <> 0 And num = eReportTabs.Finish Then
+                    cmdPrevious.Enabled = True
+                Else
+                    cmdPrevious.Enabled = False
+                End If
+            Else
+                cmdPrevious.Enabled = True
+            End If
+        End If
+
+    End Sub
+
+#Region " Determine Next Tab"
+    ''' <summary>
+    ''' This returns the entry after CurrentTab in arrTabs. The last entry, or a tab not in the
+    ''' list, leads to Finish. For example, with TabSet "2,5,9", tab 5 gives 9 and tab 9 gives
+    ''' Finish. Entries are trimmed, so spaces after commas are allowed.
+    ''' </summary>
+    Private Function DetermineNextTabFromSet(ByVal CurrentTab As eReportTabs) As eReportTabs
+        Dim intC As Integer
+        Dim tabnum As eReportTabs
+
+        For intC = 0 To UBound(arrTabs)
+            If CurrentTab = Trim(arrTabs(intC)) Then
+                If intC = UBound(arrTabs) Then
+                    tabnum = eReportTabs.Finish
+                Else
+                    tabnum = Trim(arrTabs(intC + 1))
+                End If
+
+                Exit For
+            ElseIf intC = UBound(arrTabs) Then
+                tabnum = eReportTabs.Finish
+            ElseIf CurrentTab = -1 Then
+                tabnum = CType(arrTabs(0), Integer)
+            End If
+        Next intC
+
+        Return tabnum
+    End Function
+    ''' <summary>
+    ''' From Finish this returns the entry before the last one, so arrTabs needs at least two
+    ''' entries. Otherwise it returns the entry before CurrentTab. For the first entry, or a tab not
+    ''' in the list, the result is 0, the enum default.
+    ''' </summary>
+    Private Function DeterminePreviousTabFromSet(ByVal CurrentTab As eReportTabs) As eReportTabs
+        Dim inLoop As Integer
+        Dim tabnum As eReportTabs
+
+        If CurrentTab = eReportTabs.Finish Then
+            inLoop = UBound(arrTabs)
+            tabnum = CType(arrTabs(inLoop - 1), Integer)
+        Else
+            For inLoop = 0 To UBound(arrTabs)
+
+                If CurrentTab = Trim(arrTabs(inLoop)) And inLoop > 0 Then
+                    tabnum = Trim(arrTabs(inLoop - 1))
+                    Exit For
+                End If
+            Next inLoop
+        End If
+
+        Return tabnum
+    End Function
+    Private Function DetermineNextTab(ByVal CurrentTab As eReportTabs) As Integer
+        ' step through module form
+        'Steps though tabs in order based on the previous screens/selections/clicking next
+        Select Case CurrentTab
+            ' report criteria
+            Case eReportTabs.Properties
+                If Len(myReportCriteria.TabSet) > 0 Then
+                    ' This fills arrTabs for later set-based navigation. Entry 1 is returned, so
+                    ' entry 0 is expected to be this Properties tab.
+                    arrTabs = Split(myReportCriteria.TabSet, ",")
+
+                    DetermineNextTab = CType(arrTabs(1), Integer)
+
+                ElseIf myReportCriteria.withPhotos = ePhotos.WithPhotos Then
+                    ' The Photos tab is shown only when there are photos to pick; otherwise the
+                    ' wizard goes straight to Finish.
+                    If grdPhotos.RowCount <> 0 Then
+                        DetermineNextTab = eReportTabs.Photos
+                    Else
+                        DetermineNextTab = eReportTabs.Finish
+                    End If
+                ElseIf myReportCriteria.reportMode = eReportMode.FeaturedProperty And HoldReportType = eReportType.FeaturedProperty Then
+                    DetermineNextTab = eReportTabs.Brochure
+                ElseIf HoldReportType = eReportType.FeaturedProperty Then
+                    DetermineNextTab = eReportTabs.ReportType
+                Else
+                    ' if go through whole process
+                    DetermineNextTab = eReportTabs.Finish
+                End If
+
+            Case eReportTabs.Brochure
+                'first thing was built for brocher it is set to customize
+                If previousrescomtype = IIf(rdbPropResidReport.Checked, 1, 2) Then
+
+                Else
+                    RefreshResidentialCommercial(rdbPropResidReport.Checked)
+                End If
+
+                ' Residential reports are brokerage only, so the transaction type and salespeople
+                ' choices are forced and then hidden.
+                If rdbPropResidReport.Checked Then
+                    chkBrokerage.Checked = True
+                    chkFinancing.Checked = False
+                    chkLeasing.Checked = False
+                    frameTransactionType.Visible = False
+                    frameSalespeopleOption.Visible = False
+                    RefreshResidentialCommercial(rdbPropResidReport.Checked)
+                Else
+                    frameTransactionType.Visible = True
+                    frameSalespeopleOption.Visible = True
+                End If
+
+                DetermineNextTab = eReportTabs.ReportType
+
+            Case eReportTabs.Status
+                ' With no transaction type checked, People and Presentations are skipped.
+                ' DeterminePreviousTab mirrors this for Presentations.
+                If chkBrokerage.Checked = False And chkFinancing.Checked = False And chkLeasing.Checked = False Then
+                    DetermineNextTab = eReportTabs.ExecutiveSummary
+                Else
+                    DetermineNextTab = eReportTabs.People
+                End If
+
+            Case eReportTabs.People
+                DetermineNextTab = eReportTabs.Presentations
+
+                'report format  
+            Case eReportTabs.Presentations
+                DetermineNextTab = eReportTabs.ExecutiveSummary
+
+            Case eReportTabs.ExecutiveSummary
+                DetermineNextTab = eReportTabs.Options
+
+            Case eReportTabs.Options
+                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.FeaturedProperty And myReportCriteria.reportType = eReportType.CoverPresentation Then
+                    DetermineNextTab = eReportTabs.Photos
+                Else
+                    DetermineNextTab = eReportTabs.Performance
+                End If
+
+            Case eReportTabs.Photos
+                DetermineNextTab = eReportTabs.Finish
+
+            Case eReportTabs.Performance
+                DetermineNextTab = eReportTabs.Finish
+
+                'report type
+            Case eReportTabs.ReportType
+                If rdbPropResidReport.Checked Then
+                    DetermineNextTab = eReportTabs.Status
+                Else
+                    DetermineNextTab = eReportTabs.Status
+                End If
+
+            Case Else
+                DetermineNextTab = eReportTabs.Finish
+        End Select
+
+    End Function
+
+    Private Function DeterminePreviousTab(ByVal CurrentTab As eReportTabs) As Integer
+
+        ' step through module form
+        ' Steps up through tabs in order, jumping over skipped tabs where applicable
+        Select Case CurrentTab
+            Case eReportTabs.Brochure
+                ' Without stored criteria, Brochure returns itself, so Previous leaves the user
+                ' where they are.
+                If HoldReportCriteriaStored = True Then
+                    DeterminePreviousTab = eReportTabs.Properties
+                Else
+                    DeterminePreviousTab = eReportTabs.Brochure
+
+                End If
+
+            Case eReportTabs.Status
+                DeterminePreviousTab = eReportTabs.ReportType
+
+            Case eReportTabs.Photos
+                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.Status
+                Else
+                    DeterminePreviousTab = eReportTabs.Brochure
+                End If
+
+            Case eReportTabs.ReportType
+                If myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.Brochure
+                End If
+
+                'report format
+            Case eReportTabs.Presentations
+                If chkBrokerage.Checked = False And chkFinancing.Checked = False And chkLeasing.Checked = False Then
+                    DeterminePreviousTab = eReportTabs.Status
+                Else
+                    DeterminePreviousTab = eReportTabs.People
+                End If
+
+            Case eReportTabs.ExecutiveSummary
+                DeterminePreviousTab = eReportTabs.Presentations
+
+            Case eReportTabs.People
+                DeterminePreviousTab = eReportTabs.Status
+
+            Case eReportTabs.Options
+                DeterminePreviousTab = eReportTabs.ExecutiveSummary
+
+            Case eReportTabs.Performance
+                DeterminePreviousTab = eReportTabs.Options
+
+            Case eReportTabs.Finish
+                If rdbPropResidReport.Checked Then
+                    DeterminePreviousTab = eReportTabs.Performance
+                ElseIf myReportCriteria.isResidential = False And myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.Performance
+                End If
+                ' In VB, And binds tighter than Or, so this reads as PropertyWithCommentsPhotos Or
+                ' (CoverPresentation And photos exist). When it holds, it overrides the
+                ' Performance choice above.
+                If HoldReportType = eReportType.PropertyWithCommentsPhotos Or myReportCriteria.reportType = eReportType.CoverPresentation And grdPhotos.RowCount <> 0 Then
+                    DeterminePreviousTab = eReportTabs.Photos
+                End If
+
+        End Select
+    End Function
+#End Region
+
+    Private Sub cmdPrevious_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click
+        Dim strPreviousTab As Integer
+        ' The same save, determine, set, load order as Next, so the tab being left is saved before
+        ' the selection changes.
+        If Len(myReportCriteria.TabSet) > 0 Then
+            SaveTab(uiTabReportControl.SelectedTab.Index)
+            strPreviousTab = DeterminePreviousTabFromSet(uiTabReportControl.SelectedTab.Index)
+            SetTab(strPreviousTab)
+            LoadTab(strPreviousTab)
+
+        Else
+            SaveTab(uiTabReportControl.SelectedTab.Index)
+            strPreviousTab = DeterminePreviousTab(uiTabReportControl.SelectedTab.Index)
+            SetTab(strPreviousTab)
+            LoadTab(strPreviousTab)
+
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,18 @@
+Imports ZallaLix
+Imports ZallaLix.Global
+
+Public Class SRBLCustomFeatures
+
+    Private objCustomFeatures As New ZallaLix.SYSATRACustomFeatures("TalneVio LLC", "TalneVio")
+
+    Public Sub New()
+    End Sub
+
+    Public Function GetCustomFeatures() As clsCustomFeatures
+        Dim customfeatures As clsCustomFeatures
+        customfeatures = objCustomFeatures.GetCustomFeatures()
+
+        Return customfeatures
+    End Function
+
+End Class

@@ -1,0 +1,19 @@
+Public Class SRBLEmailDocProc
+
+	Private objEMailDocProc As ZallaLix.SYSATRAEmailDocProc
+
+	Public Sub New()
+		objEMailDocProc = New ZallaLix.SYSATRAEmailDocProc("Northwind Tools Inc", "NorthwindTools")
+
+	End Sub
+
+    Public Function GetEmailDocList(ByVal UserID As String, ByVal OnlyCompleted As Boolean, ByVal OnlyCurrent As Boolean, ByVal OnlyOverdue As Boolean, ByVal DocType As String) As DataTable
+
+		Dim myDT As DataTable
+        myDT = objEMailDocProc.GetEmailDocList(UserID, OnlyCompleted, OnlyCurrent, OnlyOverdue, DocType)
+
+        Return myDT
+
+    End Function
+
+End Class

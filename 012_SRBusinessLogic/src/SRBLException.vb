@@ -1,0 +1,4 @@
+Public Class SRBLException
+    Inherits ApplicationException
+
+End Class

@@ -1,0 +1,5 @@
+Public Class SRBLExceptionInvalidGroupIDLength
+    Inherits SRBLException
+
+
+End Class

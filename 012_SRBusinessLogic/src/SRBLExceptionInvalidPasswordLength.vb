@@ -1,0 +1,4 @@
+Public Class SRBLExceptionInvalidPasswordLength
+    Inherits SRBLException
+
+End Class

@@ -1,0 +1,4 @@
+Public Class SRBLExceptionInvalidUserIDLength
+    Inherits SRBLException
+
+End Class

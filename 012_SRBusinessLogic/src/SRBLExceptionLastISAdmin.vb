@@ -1,0 +1,5 @@
+Public Class SRBLExceptionLastISAdmin
+    Inherits SRBLException
+    'Thrown when trying to remove the last ISAdmin
+
+End Class

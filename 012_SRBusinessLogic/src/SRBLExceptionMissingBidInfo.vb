@@ -1,0 +1,4 @@
+Public Class SRBLExceptionMissingBidInfo
+    Inherits SRBLException
+
+End Class

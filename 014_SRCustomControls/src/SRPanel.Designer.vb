@@ -1,0 +1,32 @@
+Partial Class SRPanel
+    Inherits System.Windows.Forms.Panel
+
+    'UserControl overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(SRForm))
+        Me.BackColor = System.Drawing.Color.White
+
+        'SRPanel
+        '
+        Me.ClientSize = New System.Drawing.Size(292, 266)
+        Me.Name = "SRPanel"
+
+    End Sub
+
+End Class
