@@ -31,7 +31,7 @@ Public Class DataTableHelper
             For j = 0 To dt.Rows.Count - 1
                 ' Appending "" turns DBNull into an empty string. Cells with no usable number add
                 ' 0 to the total.
-                total += Val(FenriLio.DataFormat.GetOnlyNumbersAndDecimal(dt.Rows(j).Item(columnkey) & ""))
+                total += Val(FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(dt.Rows(j).Item(columnkey) & ""))
             Next
         End If
         Return total

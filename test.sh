@@ -1,0 +1,28 @@
+#!/usr/bin/env bash
+# Builds every part (TalneVio.slnx) and runs every test project (*/tests/*.Tests.*proj) with
+# xunit.runner.console under Mono. Starts what the tests need: Xvfb where there is no display,
+# and the SQL Server stand-in (stubs/SqlServer) with the installed database once they are built.
+# Ends with the line 'N passed, N failed'.
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build TalneVio.slnx -nologo -clp:ErrorsOnly -v:q || { echo "0 passed, 1 failed"; exit 1; }
+
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+mapfile -t dlls < <(ls */tests/bin/Debug/net48/*.Tests.dll stubs/*/tests/bin/Debug/net48/*.Tests.dll 2>/dev/null)
+mkdir -p .testrun
+pids=()
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
+  export DISPLAY=:99
+fi
+[ -f stubs/setup-test-services.sh ] && source stubs/setup-test-services.sh
+trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done' EXIT
+
+mono "$runner" "${dlls[@]}" -noshadow -parallel none -nologo -xml .testrun/results.xml
+rc=$?
+passed=$(grep -o 'result="Pass"' .testrun/results.xml 2>/dev/null | wc -l)
+failed=$(grep -o 'result="Fail"' .testrun/results.xml 2>/dev/null | wc -l)
+[ $rc -ne 0 ] && [ "$failed" -eq 0 ] && failed=1
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
