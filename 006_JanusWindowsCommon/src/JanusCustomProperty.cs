@@ -36,7 +36,7 @@ namespace Janus.Windows.Common
 			this.owner = owner;
 		}
 
-        internal JanusCustomPropertyCollection Owner
+        internal JanusCustomPropertyCollection CustomProperties
         {
             get { return owner; }
             set { owner = value; }

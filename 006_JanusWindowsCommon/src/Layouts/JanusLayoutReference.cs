@@ -29,7 +29,7 @@ namespace Janus.Windows.Common.Layouts
             _Identifier = (string)JanusLayoutReader.GetPropertyValue(info, "RefId", typeof(string), "");
             PropertyValue p = info["Instance"];
             if (p != null)
-                _Instance = p.GetInnerValue();
+                _Instance = p.GetValue();
         }
 
         void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)

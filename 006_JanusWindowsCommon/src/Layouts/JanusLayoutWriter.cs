@@ -212,7 +212,7 @@ namespace Janus.Windows.Common.Layouts
 			}
 			foreach (PropertyValue prop in _Values)
 			{
-				prop.WriteProperty(writer, currentLayout);
+				prop.Serialize(writer, currentLayout);
 			}
 			if (_IsRootLayout)
 			{

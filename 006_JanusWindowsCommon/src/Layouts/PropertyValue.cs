@@ -56,6 +56,16 @@ namespace Janus.Windows.Common.Layouts
         private IJanusLayout layout;
 
         /// <summary>
+        /// Gets or sets whether a runtime object (image, icon, serializable) is written inline
+        /// with its value kind rather than as a layout reference.
+        /// </summary>
+        public bool IsRawValue
+        {
+            get { return saveRuntimeObjects; }
+            set { saveRuntimeObjects = value; }
+        }
+
+        /// <summary>
         /// Initializes a custom property.
         /// </summary>
         public PropertyValue(string name, object value)
@@ -134,11 +144,11 @@ namespace Janus.Windows.Common.Layouts
                 JanusLayoutReader reader;
                 if (layout == null && targetInstance is IJanusLayout)
                 {
-                    reader = JanusLayoutReader.GetReader(innerNode, (IJanusLayout)targetInstance);
+                    reader = JanusLayoutReader.FromParentNode(innerNode, (IJanusLayout)targetInstance);
                 }
                 else
                 {
-                    reader = JanusLayoutReader.GetReader(innerNode, layout);
+                    reader = JanusLayoutReader.FromParentNode(innerNode, layout);
                 }
                 ((IJanusXmlLayoutsSupport)targetInstance).Deserialize(reader);
             }
@@ -150,7 +160,7 @@ namespace Janus.Windows.Common.Layouts
             {
                 return null;
             }
-            return JanusLayoutReader.GetReader(innerNode, layout);
+            return JanusLayoutReader.FromParentNode(innerNode, layout);
         }
 
         private object GetLayoutReferenceValue(XmlNode node)
@@ -324,7 +334,7 @@ namespace Janus.Windows.Common.Layouts
                         }
                         JanusLayoutWriter writer = new JanusLayoutWriter();
                         ((IJanusXmlLayoutsSupport)value).Serialize(writer);
-                        writer.Serialize(xmlWriter, inputLayout);
+                        writer.WriteXml(xmlWriter, inputLayout);
                     }
                     else
                     {
@@ -870,8 +880,8 @@ namespace Janus.Windows.Common.Layouts
                 {
                     return (Image)ParseValue(node.FirstChild.Value);
                 }
-                XmlNode mainImageNode = JanusLayoutMerger.GetNode(node, AlphaDataElement, null);
-                XmlNode alphaNode = JanusLayoutMerger.GetNode(node, ImageDataElement, null);
+                XmlNode mainImageNode = JanusLayoutMerger.GetNamedNode(node, AlphaDataElement, null);
+                XmlNode alphaNode = JanusLayoutMerger.GetNamedNode(node, ImageDataElement, null);
 
                 byte[] alphaByteArray = null;
                 MemoryStream mainStream = null;
