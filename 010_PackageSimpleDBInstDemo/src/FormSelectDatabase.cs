@@ -480,7 +480,7 @@ namespace Package.SimpleDBInstDemo {
 			// Only an empty name is rejected; a name made only of spaces passes.
 			if (databaseName == string.Empty)
 			{
-				MessageBox.Show("Please enter a database name", PackageUtils.GetPackageName(), MessageBoxIcon.Warning);
+				MessageBox.Show("Please enter a database name", PackageUtils.GetPackageName(), MessageBoxButtons.OK, MessageBoxIcon.Warning);
 				return;
 			}
 			
