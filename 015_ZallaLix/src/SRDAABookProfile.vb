@@ -69,21 +69,21 @@ Public Class SRDAABookProfile
 	''' </summary>
 	Function GetProfileTypeUC(ByVal profile As clsAddressBookProfile) As Enums.eABookProfileTypes
 		If TypeOf profile Is clsAddressBookProfileBuyerCommercial Then
-			Return Enums.eABookProfileTypes.Buyer
+			Return Enums.eABookProfileTypes.eBuyer
 		ElseIf TypeOf profile Is clsAddressBookProfileBuyerResidential Then
-			Return Enums.eABookProfileTypes.Buyer
+			Return Enums.eABookProfileTypes.eBuyer
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorCommercial Then
-			Return Enums.eABookProfileTypes.Investor
+			Return Enums.eABookProfileTypes.eInvestor
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorResidential Then
-			Return Enums.eABookProfileTypes.Investor
+			Return Enums.eABookProfileTypes.eInvestor
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderCommercial Then
-			Return Enums.eABookProfileTypes.Lender
+			Return Enums.eABookProfileTypes.eLender
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderResidential Then
-			Return Enums.eABookProfileTypes.Lender
+			Return Enums.eABookProfileTypes.eLender
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantCommercial Then
-			Return Enums.eABookProfileTypes.Tenant
+			Return Enums.eABookProfileTypes.eTenant
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantResidential Then
-			Return Enums.eABookProfileTypes.Tenant
+			Return Enums.eABookProfileTypes.eTenant
 		End If
 
 		Return CType(profile.ABookProfileClassTypeUC_FK, Enums.eABookProfileTypes)
@@ -94,21 +94,21 @@ Public Class SRDAABookProfile
 	''' </summary>
 	Function GetDealViewTypeUC(ByVal profile As clsAddressBookProfile) As Enums.eABookProfileDealViewTypes
 		If TypeOf profile Is clsAddressBookProfileBuyerCommercial Then
-			Return Enums.eABookProfileDealViewTypes.Commercial
+			Return Enums.eABookProfileDealViewTypes.eCommercial
 		ElseIf TypeOf profile Is clsAddressBookProfileBuyerResidential Then
-			Return Enums.eABookProfileDealViewTypes.Residential
+			Return Enums.eABookProfileDealViewTypes.eResidential
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorCommercial Then
-			Return Enums.eABookProfileDealViewTypes.Commercial
+			Return Enums.eABookProfileDealViewTypes.eCommercial
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorResidential Then
-			Return Enums.eABookProfileDealViewTypes.Residential
+			Return Enums.eABookProfileDealViewTypes.eResidential
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderCommercial Then
-			Return Enums.eABookProfileDealViewTypes.Commercial
+			Return Enums.eABookProfileDealViewTypes.eCommercial
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderResidential Then
-			Return Enums.eABookProfileDealViewTypes.Residential
+			Return Enums.eABookProfileDealViewTypes.eResidential
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantCommercial Then
-			Return Enums.eABookProfileDealViewTypes.Commercial
+			Return Enums.eABookProfileDealViewTypes.eCommercial
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantResidential Then
-			Return Enums.eABookProfileDealViewTypes.Residential
+			Return Enums.eABookProfileDealViewTypes.eResidential
 		End If
 
 		Return CType(profile.ABookProfileDealViewTypeUC_FK, Enums.eABookProfileDealViewTypes)
@@ -146,36 +146,36 @@ Public Class SRDAABookProfile
 		Dim DealViewType As Enums.eABookProfileDealViewTypes = CType(Val(dr("ABookProfileDealViewTypeUC_Fk") & ""), Enums.eABookProfileDealViewTypes)
 
 		Select Case ProfileType
-			Case Enums.eABookProfileTypes.Buyer
+			Case Enums.eABookProfileTypes.eBuyer
 				Select Case DealViewType
-					Case Enums.eABookProfileDealViewTypes.Commercial
+					Case Enums.eABookProfileDealViewTypes.eCommercial
 						profile = New clsAddressBookProfileBuyerCommercial
 
-					Case Enums.eABookProfileDealViewTypes.Residential
+					Case Enums.eABookProfileDealViewTypes.eResidential
 						profile = New clsAddressBookProfileBuyerResidential
 				End Select
-			Case Enums.eABookProfileTypes.Investor
+			Case Enums.eABookProfileTypes.eInvestor
 				Select Case DealViewType
-					Case Enums.eABookProfileDealViewTypes.Commercial
+					Case Enums.eABookProfileDealViewTypes.eCommercial
 						profile = New clsAddressBookProfileInvestorCommercial
 
-					Case Enums.eABookProfileDealViewTypes.Residential
+					Case Enums.eABookProfileDealViewTypes.eResidential
 						profile = New clsAddressBookProfileInvestorResidential
 				End Select
-			Case Enums.eABookProfileTypes.Lender
+			Case Enums.eABookProfileTypes.eLender
 				Select Case DealViewType
-					Case Enums.eABookProfileDealViewTypes.Commercial
+					Case Enums.eABookProfileDealViewTypes.eCommercial
 						profile = New clsAddressBookProfileLenderCommercial
 
-					Case Enums.eABookProfileDealViewTypes.Residential
+					Case Enums.eABookProfileDealViewTypes.eResidential
 						profile = New clsAddressBookProfileLenderResidential
 				End Select
-			Case Enums.eABookProfileTypes.Tenant
+			Case Enums.eABookProfileTypes.eTenant
 				Select Case DealViewType
-					Case Enums.eABookProfileDealViewTypes.Commercial
+					Case Enums.eABookProfileDealViewTypes.eCommercial
 						profile = New clsAddressBookProfileTenantCommercial
 
-					Case Enums.eABookProfileDealViewTypes.Residential
+					Case Enums.eABookProfileDealViewTypes.eResidential
 						profile = New clsAddressBookProfileTenantResidential
 				End Select
 		End Select

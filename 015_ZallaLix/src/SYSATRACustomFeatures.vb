@@ -44,11 +44,11 @@ Public Class SYSATRACustomFeatures
             ' and a repeated code leaves the last row's value.
             If dt.Rows.Count > 0 Then
                 For i = 0 To dt.Rows.Count - 1
-                    If dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.Division Then
+                    If dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.eDivisions Then
                         features.Divisions = CStr(dt.Rows(i).Item("CustomFeatureYesNo") & "")
-                    ElseIf dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.DealTeams Then
+                    ElseIf dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.eDealTeams Then
                         features.DealTeams = CStr(dt.Rows(i).Item("CustomFeatureYesNo") & "")
-                    ElseIf dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.Leads Then
+                    ElseIf dt.Rows(i).Item("CustomFeatureUC") = FenriLio.Enums.eCustomFeatures.eLeads Then
                         features.Leads = CStr(dt.Rows(i).Item("CustomFeatureYesNo") & "")
                     End If
                 Next

@@ -158,7 +158,7 @@ Public Class SYSATRADeal
         End If
 
         ' Custom attributes are saved on both the insert and the update path.
-        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eCustomAttributeTypes.DealAttribute, CLng(deal.DealUC), deal.CustomAttributeCollection)
+        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.eDealTable, CLng(deal.DealUC), deal.CustomAttributeCollection)
 
     End Function
 
@@ -265,14 +265,14 @@ Public Class SYSATRADeal
                 d.PriceAnalysis = Nothing
                 d.AdditionalSaleInfo = Nothing
             End If
-            d.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eCustomAttributeTypes.DealAttribute, UniqueCode)
+            d.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.eDealTable, UniqueCode)
         End If
     End Sub
 
     Public Function DeleteDeal(ByVal UniqueCode As Long) As Boolean
         ' Custom attributes are stored apart from the deal and are removed first, by attribute
         ' type and deal code.
-        objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eCustomAttributeTypes.DealAttribute, UniqueCode)
+        objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.eDealTable, UniqueCode)
         SQL = "usp_DeleteDeal"
         InitializeCommand()
         AddParameter("@DealUC", SqlDbType.Int, 4, UniqueCode)

@@ -111,7 +111,7 @@ Public Class SYSATRADealBrokerage
         End If
 
         objDealBrokerageBid.SaveDealBrokerageBidCollection(CLng(brokdeal.DealBrokerageUC), brokdeal.DealBrokerageBidCollection)
-        ' Schedules are read and deleted with eDealTypes.Brokerage. This type argument has to
+        ' Schedules are read and deleted with eDealTypes.eBrokerageDeal. This type argument has to
         ' name the same type for the saved schedules to be found again.
         objDealProcSchedule.SaveDealProcScheduleCollection(CLng(brokdeal.DealBrokerageUC), 2, brokdeal.DealProcScheduleCollection)
 
@@ -217,7 +217,7 @@ Public Class SYSATRADealBrokerage
         ExecuteStoredProcedure()
 
         objDealBrokerageBid.DeleteDealBrokerageBidsOnDealBrokerage(UniqueCode)
-        objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, Enums.eDealTypes.Brokerage)
+        objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, Enums.eDealTypes.eBrokerageDeal)
 
         Return True
     End Function
@@ -402,7 +402,7 @@ Public Class SYSATRADealBrokerage
 
         'Fill in the rest of the brokage object with any addl fields
         brokdeal.DealBrokerageBidCollection = objDealBrokerageBid.GetDealBrokerageBidCollection(CLng(brokdeal.DealBrokerageUC))
-        brokdeal.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(CLng(brokdeal.DealBrokerageUC), Enums.eDealTypes.Brokerage)
+        brokdeal.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(CLng(brokdeal.DealBrokerageUC), Enums.eDealTypes.eBrokerageDeal)
         Return brokdeal
     End Function
     Private Sub AddDealBrokerageRowToCollection(ByVal row As DataRow, ByVal coll As clsDealBrokerageCollection)

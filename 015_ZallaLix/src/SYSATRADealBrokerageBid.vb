@@ -74,7 +74,7 @@ Public Class SYSATRADealBrokerageBid
         End If
 
         ' This runs after the add or update so the bid code exists for new bids.
-        objCustomAttribute.SaveCustomAttributeCollection(eTables.DealBrokerageBid, CLng(brokbid.DealBrokerageBidUC), brokbid.CustomAttributeCollection)
+        objCustomAttribute.SaveCustomAttributeCollection(eTables.eBidTable, CLng(brokbid.DealBrokerageBidUC), brokbid.CustomAttributeCollection)
 
         If SoftwareLevel > 1 Then
             ' This re-reads the bid just written so the history compares stored values, not the
@@ -197,7 +197,7 @@ Public Class SYSATRADealBrokerageBid
     Public Function DeleteDealBrokerageBid(ByVal UniqueCode As Long) As Boolean
 
         ' Custom attributes are cleared first, then the bid row. Notes are not touched.
-        objCustomAttribute.DeleteCustomAttributesOnRecord(eTables.DealBrokerageBid, UniqueCode)
+        objCustomAttribute.DeleteCustomAttributesOnRecord(eTables.eBidTable, UniqueCode)
 
         SQL = "usp_DeleteDealBrokerageBid"
         InitializeCommand()
@@ -516,11 +516,11 @@ Public Class SYSATRADealBrokerageBid
         brokbid.DealBrokerageBidWhoModifiedUserLogin_FK = row("DealBrokerageBidWhoModifiedUserLogin_FK") & ""
         ' The note and custom attributes are fetched per row, which adds round trips for each bid
         ' in a collection.
-        brokbid.DealBrokerageBidLatestNote = objNote.GetLatestNote(brokbid.DealBrokerageBidUC, eTables.DealBrokerageBid)
+        brokbid.DealBrokerageBidLatestNote = objNote.GetLatestNote(brokbid.DealBrokerageBidUC, eTables.eBidTable)
 
         brokbid.DealBrokerageBidHasMortgageContingency = row("DealBrokerageBidHasMortgageContingency") & ""
 
-        brokbid.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(eTables.DealBrokerageBid, CLng(brokbid.DealBrokerageBidUC))
+        brokbid.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(eTables.eBidTable, CLng(brokbid.DealBrokerageBidUC))
 
         Return brokbid
 

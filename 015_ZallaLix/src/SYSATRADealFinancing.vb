@@ -102,7 +102,7 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
         End If
         ' Add and Update always return True, so these saves run whatever the result.
         Me.objDealFinancingQuote.SaveDealFinancingQuoteCollection(financingdeal.DealFinancingUC, financingdeal.DealFinancingQuoteCollection)
-        Me.objDealProcSchedule.SaveDealProcScheduleCollection(financingdeal.DealFinancingUC, Enums.eDealTypes.Financing, financingdeal.DealProcScheduleCollection)
+        Me.objDealProcSchedule.SaveDealProcScheduleCollection(financingdeal.DealFinancingUC, Enums.eDealTypes.eFinancingDeal, financingdeal.DealProcScheduleCollection)
         Return Result
     End Function
     Private Function AddDealFinancing(ByVal financingdeal As clsDealFinancing) As Boolean
@@ -173,7 +173,7 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
 
         'delete dealffc quote from tblDealFinancingQuote
         Me.objDealFinancingQuote.DeleteDealFinancingQuotesOnDealFinancing(UniqueCode)
-        Me.objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, Enums.eDealTypes.Financing)
+        Me.objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, Enums.eDealTypes.eFinancingDeal)
         Return True
     End Function
     ''' <summary>
@@ -282,7 +282,7 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
         Me.objDeal.FillDeal(financing, financing.DealFinancingDealUC_FK)
 
         financing.DealFinancingQuoteCollection = objDealFinancingQuote.GetDealFinancingQuoteCollection(financing.DealFinancingUC)
-        financing.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(financing.DealFinancingUC, FenriLio.Enums.eDealTypes.Financing)
+        financing.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(financing.DealFinancingUC, FenriLio.Enums.eDealTypes.eFinancingDeal)
         Return financing
     End Function
     Private Sub AddDealFinancingRowToCollection(ByVal row As DataRow, ByVal coll As clsDealFinancingCollection)

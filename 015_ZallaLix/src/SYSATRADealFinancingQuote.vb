@@ -57,7 +57,7 @@ Public Class SYSATRADealFinancingQuote
         End If
 
         'save any custom attributes
-        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.DealFinancingQuote, CLng(financingquote.DealFinancingQuoteUC), financingquote.CustomAttributeCollection)
+        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.eQuoteTable, CLng(financingquote.DealFinancingQuoteUC), financingquote.CustomAttributeCollection)
 
     End Function
 
@@ -198,7 +198,7 @@ Public Class SYSATRADealFinancingQuote
     Function DeleteDealFinancingQuote(ByVal UniqueCode As Long) As Boolean
 
         'deletedependencies
-        Call objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.DealFinancingQuote, UniqueCode)
+        Call objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.eQuoteTable, UniqueCode)
 
         'delete the record
         SQL = "usp_DeleteDealFinancingQuote"
@@ -354,10 +354,10 @@ Public Class SYSATRADealFinancingQuote
 
         ' Each row costs two further lookups, the latest note and the custom attributes, so a
         ' collection of N quotes makes 2N of them.
-        obj.DealFinancingQuoteLatestNote = objNote.GetLatestNote(obj.DealFinancingQuoteUC, FenriLio.Enums.eTables.DealFinancingQuote)
+        obj.DealFinancingQuoteLatestNote = objNote.GetLatestNote(obj.DealFinancingQuoteUC, FenriLio.Enums.eTables.eQuoteTable)
 
         ' CLng requires the row's UC to be numeric.
-        obj.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.DealFinancingQuote, CLng(obj.DealFinancingQuoteUC))
+        obj.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.eQuoteTable, CLng(obj.DealFinancingQuoteUC))
 
         Return obj
     End Function

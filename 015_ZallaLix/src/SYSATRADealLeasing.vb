@@ -108,7 +108,7 @@ Public Class SYSATRADealLeasing
         'save the deal leasing offers
         objDealLeasingOffer.SaveDealLeasingOfferCollection(CLng(dealleasing.DealLeasingUC), dealleasing.DealLeasingOfferCollection)
         'save the deal procsched
-        objDealProcSchedule.SaveDealProcScheduleCollection(CLng(dealleasing.DealLeasingUC), eDealTypes.eLeasing, dealleasing.DealProcScheduleCollection)
+        objDealProcSchedule.SaveDealProcScheduleCollection(CLng(dealleasing.DealLeasingUC), eDealTypes.eLeasingDeal, dealleasing.DealProcScheduleCollection)
 
 
     End Function
@@ -201,7 +201,7 @@ Public Class SYSATRADealLeasing
         'delete leasing offers on leasing deal
         objDealLeasingOffer.DeleteDealLeasingOffersOnDealLeasing(UniqueCode)
         'delete the procsched
-        objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, eDealTypes.eLeasing)
+        objDealProcSchedule.DeleteDealProcSchedule(UniqueCode, eDealTypes.eLeasingDeal)
         Return True
 
     End Function
@@ -334,7 +334,7 @@ Public Class SYSATRADealLeasing
         'now get the leasing offers.....
         MyDealLeasing.DealLeasingOfferCollection = objDealLeasingOffer.GetDealLeasingOfferCollection(CLng(MyDealLeasing.DealLeasingUC))
         'now get the deals procsched collection
-        MyDealLeasing.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(CLng(MyDealLeasing.DealLeasingUC), eDealTypes.eLeasing)
+        MyDealLeasing.DealProcScheduleCollection = objDealProcSchedule.GetDealProcScheduleCollection(CLng(MyDealLeasing.DealLeasingUC), eDealTypes.eLeasingDeal)
         ' Each row also loads its deal, offers and schedule, so a collection of n rows runs
         ' these three lookups n times.
         Return MyDealLeasing

@@ -88,7 +88,7 @@ Public Class SYSATRADealLeasingOffer
         End If
         ' Custom attributes are saved on every call. CLng needs a numeric UC, which the branch
         ' above guarantees for new offers.
-        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.DealLeasingOffer, CLng(dealleasingoffer.DealLeasingOfferUC), dealleasingoffer.CustomAttributeCollection)
+        objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.eLeaseTable, CLng(dealleasingoffer.DealLeasingOfferUC), dealleasingoffer.CustomAttributeCollection)
 
     End Function
 
@@ -202,7 +202,7 @@ Public Class SYSATRADealLeasingOffer
     Public Function DeleteDealLeasingOffer(ByVal UniqueCode As Long) As Boolean
 
         ' Delete any custom attributes
-        objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.DealLeasingOffer, UniqueCode)
+        objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.eLeaseTable, UniqueCode)
 
         SQL = "usp_DeleteDealLeasingOffer"
         InitializeCommand()
@@ -417,8 +417,8 @@ Public Class SYSATRADealLeasingOffer
             .DealLeasingOfferWhoModifiedUserLogin_FK = row("DealLeasingOfferWhoModifiedUserLogin_FK") & ""
             ' Each row costs two further lookups, one for the note and one for the attributes. For
             ' a deal with 10 offers, GetDealLeasingOfferCollection makes 21 database calls.
-            .DealLeasingOfferLatestNote = objnote.GetLatestNote(.DealLeasingOfferUC, FenriLio.Enums.eTables.DealLeasingOffer)
-            .CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.DealLeasingOffer, CLng(.DealLeasingOfferUC))
+            .DealLeasingOfferLatestNote = objnote.GetLatestNote(.DealLeasingOfferUC, FenriLio.Enums.eTables.eLeaseTable)
+            .CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.eLeaseTable, CLng(.DealLeasingOfferUC))
         End With
 
     End Function

@@ -143,17 +143,17 @@ Public Class SYSATRADealRelatedSalespeople
         FillDataSet(ds, "usp_GetUserDealRelationship")
         dt = ds.Tables("usp_GetUserDealRelationship")
 
-        ' Only the first row is read. A watcher flag of False means Directly_Related, and True
-        ' means Relationship_Through_ABook. When there is no row at all, the result is
-        ' Not_Related.
+        ' Only the first row is read. A watcher flag of False means eOwner, and True
+        ' means eWatcher. When there is no row at all, the result is
+        ' eNotRelated.
         If dt.Rows.Count > 0 Then
             If dt.Rows(0).Item("DealRelatedSalespeopleUserIsOnlyWatcher") = False Then
-                Return Enums.eUserDealPropertyRelationships.Directly_Related
+                Return Enums.eUserDealPropertyRelationships.eOwner
             Else
-                Return Enums.eUserDealPropertyRelationships.Relationship_Through_ABook
+                Return Enums.eUserDealPropertyRelationships.eWatcher
             End If
         Else
-            Return Enums.eUserDealPropertyRelationships.Not_Related
+            Return Enums.eUserDealPropertyRelationships.eNotRelated
         End If
 
 

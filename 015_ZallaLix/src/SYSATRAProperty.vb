@@ -108,7 +108,7 @@ Public Class SYSATRAProperty
         End If
 
         If prop.InitializedPart(clsProperty.eParts.eCustomFields) = True Then
-            objCustomAttribute.SaveCustomAttributeCollection(CustomAttributeTypes.Properties, prop.PropertyUC, prop.CustomAttributeCollection)
+            objCustomAttribute.SaveCustomAttributeCollection(FenriLio.Enums.eTables.ePropertyTable, prop.PropertyUC, prop.CustomAttributeCollection)
         End If
 
         If prop.InitializedPart(clsProperty.eParts.eRelatedSalespeople) = True Then
@@ -406,8 +406,8 @@ Public Class SYSATRAProperty
 
         ' Every part flag is cleared so that a later SaveProperty on this object writes only the
         ' main row. The loop starts at 1, so the enum's parts are expected to run from 1 to
-        ' lastPartIndex.
-        For i = 1 To clsProperty.eParts.lastPartIndex
+        ' NUM_PARTS.
+        For i = 1 To clsProperty.NUM_PARTS
             prop.InitializedPart(i) = False
         Next i
 
@@ -423,7 +423,7 @@ Public Class SYSATRAProperty
 
         prop = GetPropertySimple(UniqueCode)
 
-        For i = 1 To clsProperty.eParts.lastPartIndex
+        For i = 1 To clsProperty.NUM_PARTS
             InitializePart(prop, i)
         Next i
 
@@ -452,7 +452,7 @@ Public Class SYSATRAProperty
             Case clsProperty.eParts.eRelatedContacts
                 prop.RelatedContactCollection = objRelatedContact.GetRelatedContactCollectionOnProperty(prop.PropertyUC)
             Case clsProperty.eParts.eCustomFields
-                prop.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(CustomAttributeTypes.Properties, prop.PropertyUC)
+                prop.CustomAttributeCollection = objCustomAttribute.GetCustomAttributeCollection(FenriLio.Enums.eTables.ePropertyTable, prop.PropertyUC)
             Case clsProperty.eParts.eRelatedSalespeople
                 prop.PropertyRelatedSalespeopleCollection = objPropertyRelatedSalespeople.GetRelatedSalespeopleCollectionOnProperty(prop.PropertyUC)
             Case clsProperty.eParts.eClosingCosts
@@ -511,7 +511,7 @@ Public Class SYSATRAProperty
         objRelatedContact.DeleteRelatedContactsOnProperty(UniqueCode)
 
         'delete Custom Attribute data associated with this record
-        objCustomAttribute.DeleteCustomAttributesOnRecord(CustomAttributeTypes.Properties, UniqueCode)
+        objCustomAttribute.DeleteCustomAttributesOnRecord(FenriLio.Enums.eTables.ePropertyTable, UniqueCode)
 
         'delete related salesperson records on property
         objPropertyRelatedSalespeople.DeleteRelatedSalespeopleOnProperty(UniqueCode, True)

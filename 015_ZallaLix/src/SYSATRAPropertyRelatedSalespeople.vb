@@ -125,9 +125,9 @@ Public Class SYSATRAPropertyRelatedSalespeople
         If dt.Rows.Count > 0 Then
             ' Only the first row is read: a watcher flag of False means involved, True means only
             ' watching.
-            If dt.Rows(0)("PropertyRelatedSalespeopleUserIsOnlyWatcher") = False Then Return FenriLio.Enums.eUserDealPropertyRelationships.UserInvolved Else Return FenriLio.Enums.eUserDealPropertyRelationships.UserWatching
+            If dt.Rows(0)("PropertyRelatedSalespeopleUserIsOnlyWatcher") = False Then Return FenriLio.Enums.eUserDealPropertyRelationships.eOwner Else Return FenriLio.Enums.eUserDealPropertyRelationships.eWatcher
         Else
-            Return FenriLio.Enums.eUserDealPropertyRelationships.UserRemoved
+            Return FenriLio.Enums.eUserDealPropertyRelationships.eNotRelated
         End If
 
     End Function

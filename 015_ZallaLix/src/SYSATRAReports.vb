@@ -504,7 +504,7 @@ Public Class SYSATRAReports
             clsReportCriteria.ReportCriteriaName = CStr(dtReportCriteria.Rows(0).Item("ReportCriteriaName") & "")
             ' ReportId holds the report's integer value and is assigned back to ReportName;
             ' SaveReportCriteria writes it with CInt.
-            clsReportCriteria.ReportName() = CInt(dtReportCriteria.Rows(0).Item("ReportId") & "")
+            clsReportCriteria.ReportName = CInt(dtReportCriteria.Rows(0).Item("ReportId") & "")
             clsReportCriteria.TabSet = CStr(dtReportCriteria.Rows(0).Item("ReportTabSet") & "")
             clsReportCriteria.reportMode = CInt(dtReportCriteria.Rows(0).Item("reportMode") & "")
             clsReportCriteria.reportType = CInt(dtReportCriteria.Rows(0).Item("reportType") & "")

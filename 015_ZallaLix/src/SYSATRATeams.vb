@@ -153,7 +153,7 @@ Public Class SYSATRATeams
             AddTeamMemberToTeam(teamuc, member)
 
             'if teams are enabled and filtered and the member is a team admin then make sure the user has the security we are assigning
-            If PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
+            If [Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And [Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 If member.IsAdmin Then
                     ' Only members flagged IsAdmin reach this point. The user is put in the
                     ' "Admin" group first, and then every user-only right is removed.
@@ -201,7 +201,7 @@ Public Class SYSATRATeams
         Me.ExecuteStoredProcedure()
 
         'if teams are enabled and filtered and the team is the admin team then make sure the user has the security we are assigning
-        If PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
+        If [Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And [Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             ' Team 1 is handled as the IS admin team here and in IAmLastISAdmin, which counts rows
             ' with teamuc_fk=1. Any member added to it is moved to the "Admin" group, whether or
             ' not IsAdmin is set.

@@ -171,8 +171,8 @@ Public Class SYSATRAToDo
         Me.InitializeCommand()
         Me.AddParameter("@ToDoItemUC", SqlDbType.Int, 4, ToDoItemUC)
 
-        ' IsPro is False only at the ContactManagementSystem level; every other level sends True.
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        ' IsPro is False only at the eBasic level; every other level sends True.
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("False", False))
         Else
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("True", False))
@@ -449,12 +449,12 @@ Public Class SYSATRAToDo
 
         Me.SQL = "usp_GetToDoList_ByUser"
         Me.InitializeCommand()
-        ' At the ContactManagementSystem level an empty user ID is sent instead of the caller's.
+        ' At the eBasic level an empty user ID is sent instead of the caller's.
         ' At a level not listed in these branches, no @UserID parameter is added at all.
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@UserID", SqlDbType.NVarChar, 100, "")
-        ElseIf (clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementPlusOutlook) Or _
-            (clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementEnterprise) Then
+        ElseIf (clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ePro) Or _
+            (clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ePremier) Then
             Me.AddParameter("@UserID", SqlDbType.NVarChar, 100, UserID)
         End If
         Me.AddParameter("@OnlyCompleted", SqlDbType.Bit, 1, OnlyCompleted)
@@ -480,7 +480,7 @@ Public Class SYSATRAToDo
         Me.InitializeCommand()
         Me.AddParameter("@ToDoUC", SqlDbType.Int, Len(ToDoUC), ToDoUC)
         Me.AddParameter("@ToDoLayout", SqlDbType.Text, Len(ToDoLayout), ToDoLayout)
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("False", False))
         Else
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("True", False))
@@ -506,10 +506,10 @@ Public Class SYSATRAToDo
         Const FalseValue = False
         Dim ReturnValue As Boolean = FalseValue
 
-        ' At the ContactManagementSystem level the layout and reminders live on the shared item
+        ' At the eBasic level the layout and reminders live on the shared item
         ' row. At other levels they are stored on the calling user's row in
         ' tblToDoItemRelatedUsers.
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.SQL = "UPDATE [dbo].[tblToDoItems] SET " & _
                     "[ToDoLayout] = '" & SQLFormat.Apostrophe(ToDoLayout) & "'" & _
                     ", [ReminderEmail] = 0" & _
@@ -552,7 +552,7 @@ Public Class SYSATRAToDo
         Me.AddParameter("@ToDoItemUC", SqlDbType.Int, Len(ToDoItemUC), ToDoItemUC)
         Me.AddParameter("@ReminderPopup", SqlDbType.Bit, 1, PopUpEnabled)
 
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("False", False))
         Else
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("True", False))
@@ -580,7 +580,7 @@ Public Class SYSATRAToDo
         Me.InitializeCommand()
         Me.AddParameter("@ToDoItemUC", SqlDbType.Int, Len(ToDoItemUC), ToDoItemUC)
 
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("False", False))
         Else
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("True", False))
@@ -615,7 +615,7 @@ Public Class SYSATRAToDo
         Me.SQL = "usp_GetToDoItem"
         Me.InitializeCommand()
         Me.AddParameter("@ToDoItemUC", SqlDbType.Int, 4, ToDoItemUC)
-        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.ContactManagementSystem Then
+        If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("False", False))
         Else
             Me.AddParameter("@IsPro", SqlDbType.Bit, 1, SqlFormatBooleanValue("True", False))

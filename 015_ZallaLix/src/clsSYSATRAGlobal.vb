@@ -12,6 +12,8 @@ Public Class clsSYSATRAGlobal
 	Public Shared DBDecryptLogin As String
 	Public Shared DBDecrytPassword As String
 	Public Shared NetworkServer As String
+	Public Shared gCompany As String = "TalneVio LLC"
+	Public Shared gApplication As String = "TalneVio"
 	Public Shared SoftwareLevel As Enums.eSoftwareLevel
 	Public Shared dsSecurityRights As New DataSet
 	Public Shared dsSupervisorsAndAssistants As New DataSet

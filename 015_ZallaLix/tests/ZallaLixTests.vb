@@ -1,0 +1,36 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Xunit
+Imports ZallaLix
+
+Public Class TestDBConnectionTests
+    ''' <summary>
+    ''' Stores the server, database, login and password the way the setup programs do (encrypted in
+    ''' SRConfig.xml) and loads them into clsSYSATRAGlobal the way TalneVio does at start.
+    ''' </summary>
+    Friend Shared Sub LoadStoredSettings(ByVal server As String, ByVal database As String)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ZallaLixTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        SYSATRAConfigFunctions.m_ConfigFilePath = folder
+        Call (New SYSATRAConfigFunctions).writeXMLFile(folder & "\SRConfig.xml", database, "sa", "secret", server)
+
+        clsSYSATRAGlobal.DBDecryptLogin = SYSATRAConfigFunctions.SRConfigReadKey("Login", True, True)
+        clsSYSATRAGlobal.DBServer = SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True)
+        clsSYSATRAGlobal.DBDecrytPassword = SYSATRAConfigFunctions.SRConfigReadKey("Password", True, True)
+        clsSYSATRAGlobal.DBDatabase = SYSATRAConfigFunctions.SRConfigReadKey("Database", True, True)
+    End Sub
+
+    <Fact>
+    Public Sub FailsWithItsMessageWhenTheServerIsDown()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server As String = "127.0.0.1," & CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        LoadStoredSettings(server, "TalneVio")
+
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection())
+        Assert.Contains("Problem: Can not ping the sql server '" & server & "'", ex.Message)
+        Assert.Equal("Connection to database failed.", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection(False))
+    End Sub
+End Class
