@@ -13,7 +13,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Represents a control for displays a hierarchy of dates
 	/// </summary>
 	[ToolboxItem(false)]
-	public partial class Calendar : Control, JNSB
+	public partial class Calendar : Control, ICalendarStyleOwner
     {
 		#region Private members
         System.ComponentModel.IContainer components;
@@ -83,13 +83,13 @@ namespace Janus.Windows.CalendarCombo
 		CalendarFormatStyle headerFormatStyle;
 		CalendarFormatStyle dayHeadersFormatStyle;
 		CalendarBackgroundStyle monthBackgroundStyle;
-        JNSC availableBounds;
+        DateRange availableBounds;
 		Color todayRectangleFrameColor;
 		bool showTodayRect;
 		DateTime maxDate;
 		DateTime minDate;
         ControlStyle controlStyle;
-		internal JNSE dropOwner;
+		internal IDropDownOwner dropOwner;
 		internal bool GoToTodayMonth;
 
 		Rectangle ptmp;
@@ -137,12 +137,12 @@ namespace Janus.Windows.CalendarCombo
             base.Dispose(disposing);
         }
 
-        Calendar JNSB.Calendar
+        Calendar ICalendarStyleOwner.Calendar
         {
             get { return this; }
         }
 
-        void JNSB.Invalidate()
+        void ICalendarStyleOwner.Invalidate()
         {
             base.Invalidate();
         }
@@ -1851,7 +1851,7 @@ namespace Janus.Windows.CalendarCombo
 				// The available range runs from the first date of the top-left shape to the last
 				// date of the bottom-right shape. HitTest(DateTime) and FindDay reject dates
 				// outside it.
-				this.ComputeAvailableBounds (new JNSC(
+				this.ComputeAvailableBounds (new DateRange(
 					headersShape [0, 0].GetDateBounds().lowerDate,
 					headersShape [rows - 1, columns - 1].GetDateBounds().upperDate));
 			}
@@ -1863,7 +1863,7 @@ namespace Janus.Windows.CalendarCombo
 			Invalidate();
 		}
 
-		private void ComputeAvailableBounds(JNSC bounds)
+		private void ComputeAvailableBounds(DateRange bounds)
 		{
 			if(availableBounds.upperDate != bounds.upperDate
 				|| availableBounds.lowerDate != bounds.lowerDate)

@@ -7,12 +7,12 @@ namespace Janus.Windows.CalendarCombo
 {
 	internal struct DateRange
 	{
-		public System.DateTime StartDate; public System.DateTime EndDate; internal DateRange(System.DateTime Start, System.DateTime End)
-		{ StartDate = Start; this.EndDate = End; }
+		public System.DateTime lowerDate; public System.DateTime upperDate; internal DateRange(System.DateTime Start, System.DateTime End)
+		{ lowerDate = Start; this.upperDate = End; }
 		/// <summary>
 		/// A range is incomplete when either end is still DateTime.MinValue.
 		/// </summary>
-		internal bool IsIncomplete() { if (StartDate == System.DateTime.MinValue) { return true; } if (this.EndDate == System.DateTime.MinValue) { return true; } return false; }
+		internal bool IsIncomplete() { if (lowerDate == System.DateTime.MinValue) { return true; } if (this.upperDate == System.DateTime.MinValue) { return true; } return false; }
 	}
 
 	/// <summary>

@@ -25,7 +25,7 @@ namespace Janus.Windows.CalendarCombo
 		private ComboButton checkBoxButton;
 		private ControlStyle buttonsStyle;
 		private Timer repeatTimer;
-		private CalendarLicenseProvider.CalendarLicense license;
+		private CalendarLicenseProvider.CalendarLicenseClass license;
 		private DateTime currentValue;
 		private DateElement[] elements;
 		private ControlStyle controlStyle;
@@ -116,9 +116,9 @@ namespace Janus.Windows.CalendarCombo
 					LicenseContext current=LicenseManager.CurrentContext;
 					try
 					{
-						LicenseManager.CurrentContext = new CalendarLicenseContext();
+						LicenseManager.CurrentContext = new SavedLicenseContext();
 						LicenseManager.LockContext(licenseLock);
-						license = (CalendarLicenseProvider.CalendarLicense)LicenseManager.Validate(typeof (CalendarCombo),this);
+						license = (CalendarLicenseProvider.CalendarLicenseClass)LicenseManager.Validate(typeof (CalendarCombo),this);
 					}
 					
 					finally
@@ -130,7 +130,7 @@ namespace Janus.Windows.CalendarCombo
 			}
 			else
 			{
-				license = (CalendarLicenseProvider.CalendarLicense)LicenseManager.Validate(typeof (CalendarCombo),this);
+				license = (CalendarLicenseProvider.CalendarLicenseClass)LicenseManager.Validate(typeof (CalendarCombo),this);
 			}
 		}
 		#endregion Inicialization

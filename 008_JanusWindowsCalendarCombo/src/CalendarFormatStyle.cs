@@ -36,7 +36,7 @@ namespace Janus.Windows.CalendarCombo
 		/// Either a Calendar or a ControlStyle. It decides where defaults for blend, blend colour
 		/// and back colour come from, and which control gets invalidated.
 		/// </summary>
-		internal JNSB owner;
+		internal ICalendarStyleOwner owner;
 		private float fontScale = 1f;
 		private Color backColor;
 		private Color backColorGradient;
@@ -84,7 +84,7 @@ namespace Janus.Windows.CalendarCombo
 			Reset();
 		}
 
-		internal CalendarFormatStyle(JNSB owner, PredefinedStyle predefinedStyle) 
+		internal CalendarFormatStyle(ICalendarStyleOwner owner, PredefinedStyle predefinedStyle) 
 		{
 			this.owner = owner;
 			this.predefinedStyle = predefinedStyle;

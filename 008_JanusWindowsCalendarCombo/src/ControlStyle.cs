@@ -11,13 +11,13 @@ namespace Janus.Windows.CalendarCombo
 	/// Defines the appearance of an CalendarCombo control and drop-down calendar.
 	/// </summary>
 	[TypeConverter(typeof(ExpandableObjectConverter))]
-	public class ControlStyle : JNSB
+	public class ControlStyle : ICalendarStyleOwner
 	{
 		/// <summary>
 		/// Owner that is told of every change; it may be null, and then changes are not passed on
 		/// and flat borders fall back to the system dark pen.
 		/// </summary>
-		internal JNSF jb;
+		internal IControlStyleOwner jb;
 		private Brush controlTextBrush;
 		private Pen controlTextPen;
 		private Pen hoverBorderPen;
@@ -36,7 +36,7 @@ namespace Janus.Windows.CalendarCombo
 		private CalendarFormatStyle formatStyle = null;
 		private CalendarFormatStyle hotFormatStyle = null;
 		private CalendarFormatStyle pressedFormatStyle = null;
-		internal ControlStyle(JNSF owner) : base()
+		internal ControlStyle(IControlStyleOwner owner) : base()
 		{
 			this.jb = owner;
 		}
@@ -576,17 +576,17 @@ namespace Janus.Windows.CalendarCombo
                 return pressedFormatStyle;
             }
         }
-        #region JNSB Members
+        #region ICalendarStyleOwner Members
 
         /// <summary>
         /// Style objects belong to no calendar.
         /// </summary>
-        Calendar JNSB.Calendar
+        Calendar ICalendarStyleOwner.Calendar
         {
             get { return null; }
         }
 
-        void JNSB.Invalidate()
+        void ICalendarStyleOwner.Invalidate()
         {
             OnChanged();
         }

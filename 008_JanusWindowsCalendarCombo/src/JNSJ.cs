@@ -5,7 +5,7 @@ using System.Globalization;
 
 namespace Janus.Windows.CalendarCombo
 {
-	internal partial class JNSJ
+	internal partial class DateElement
 	{
 		public StringFormat DrawFormat;
 		public Rectangle Bounds;
@@ -21,7 +21,7 @@ namespace Janus.Windows.CalendarCombo
 		/// <summary>
 		/// Classifies one format token by its prefix. Empty text always becomes a literal.
 		/// </summary>
-		internal JNSJ(bool literal,string text)
+		internal DateElement(bool literal,string text)
 		{
 			DrawFormat = (StringFormat)StringFormat.GenericTypographic.Clone();
 			DrawFormat.LineAlignment = StringAlignment.Center;
@@ -205,7 +205,7 @@ namespace Janus.Windows.CalendarCombo
 		/// 30 + 3 in January gives 33 - 31 = 2 in the same month. Year is clamped to maxDate's
 		/// year.
 		/// </summary>
-		public DateTime Increment(DateTime dt,JNSG delta,DateTime maxDate)
+		public DateTime Increment(DateTime dt,IncrementSettings delta,DateTime maxDate)
 		{
 			int year = dt.Year;
 			int month = dt.Month;
@@ -229,7 +229,7 @@ namespace Janus.Windows.CalendarCombo
 				case  PortionType.Day:					
 					// Wraps only once, so a step larger than the month length can still leave day
 					// above the limit. The clamp at the end of the method handles that case.
-					day += delta.c;
+					day += delta.Days;
 					if(day > DateTime.DaysInMonth(year,month) )
 					{
 						day -= DateTime.DaysInMonth(year,month);
@@ -238,11 +238,11 @@ namespace Janus.Windows.CalendarCombo
 				case  PortionType.Hour12:
 					if(hour < 12)
 					{
-                        hour += (int)delta.d;
+                        hour += (int)delta.Hours;
 					}
 					else
 					{
-						hour += (int)delta.d;
+						hour += (int)delta.Hours;
 						// In the afternoon, stepping past 23 goes to 0 instead of wrapping by 24.
 						if(hour > 23)
 						{
@@ -251,14 +251,14 @@ namespace Janus.Windows.CalendarCombo
 					}
 					break;
 				case  PortionType.Hour24:
-					hour += (int)delta.d;
+					hour += (int)delta.Hours;
 					if(hour > 23)
 					{
 						hour -= 24;
 					}
 					break;
 				case  PortionType.Minute:
-					minute += (int)delta.e;
+					minute += (int)delta.Minutes;
 					if(minute > 59)
 					{
 						minute -= 60;
@@ -267,21 +267,21 @@ namespace Janus.Windows.CalendarCombo
 				case PortionType.Month:
 				case PortionType.MonthAbbreviated:
 				case PortionType.MonthName:
-					month += (int)delta.b;
+					month += (int)delta.Months;
 					if(month > DateTimeFormatInfo.CurrentInfo.Calendar.GetMonthsInYear(year) )
 					{
 						month -= DateTimeFormatInfo.CurrentInfo.Calendar.GetMonthsInYear(year);
 					}
 					break;
 				case  PortionType.Second:
-					second += (int)delta.f;
+					second += (int)delta.Seconds;
 					if(second > 59)
 					{
 						second -= 60;
 					}
 					break;
 				case  PortionType.Year:
-					year += (int)delta.a;
+					year += (int)delta.Years;
 					if(year > maxDate.Year)
 					{
 						year = maxDate.Year;
@@ -304,7 +304,7 @@ namespace Janus.Windows.CalendarCombo
 		/// Mirror of Increment. Year is clamped to minYear's year, and months wrap by 12 whatever
 		/// the calendar.
 		/// </summary>
-		public DateTime Decrement(DateTime dt,JNSG delta,DateTime minYear)
+		public DateTime Decrement(DateTime dt,IncrementSettings delta,DateTime minYear)
 		{
 			int year = dt.Year;
 			int month = dt.Month;
@@ -325,7 +325,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				break;
 			case  PortionType.Day:
-				day -= delta.c;
+				day -= delta.Days;
 				if(day < 1)
 				{
 					day += DateTime.DaysInMonth(year,month);
@@ -334,7 +334,7 @@ namespace Janus.Windows.CalendarCombo
 			case  PortionType.Hour12:
 				if(hour < 12)
 				{
-					hour -= (int)delta.d;
+					hour -= (int)delta.Hours;
 					if(hour < 0)
 					{
 						hour += 24;
@@ -342,7 +342,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				else
 				{
-					hour -= (int)delta.d;
+					hour -= (int)delta.Hours;
 					if(hour < 0)
 					{
 						// In the afternoon, going below 0 adds 12, not 24.
@@ -351,14 +351,14 @@ namespace Janus.Windows.CalendarCombo
 				}
 				break;
 			case  PortionType.Hour24:
-				hour = hour - (int)delta.d;
+				hour = hour - (int)delta.Hours;
 				if(hour < 0)
 				{
 					hour += 24;
 				}
 				break;
 			case  PortionType.Minute:
-				minute -= (int)delta.e;
+				minute -= (int)delta.Minutes;
 				if(minute < 0)
 				{
 					minute += 60;
@@ -367,21 +367,21 @@ namespace Janus.Windows.CalendarCombo
 			case PortionType.Month:
 			case PortionType.MonthAbbreviated:
 			case PortionType.MonthName:
-				month-=(int)delta.b;
+				month-=(int)delta.Months;
 				if(month < 1)
 				{
 					month += 12;
 				}
 				break;
 			case  PortionType.Second:
-				second -= (int)delta.f;
+				second -= (int)delta.Seconds;
 				if(second < 0)
 				{
 					second+=60;
 				}
 				break;
 			case  PortionType.Year:
-				year-=(int)delta.a;
+				year-=(int)delta.Years;
 				if(year < minYear.Year)
 				{
 					year = minYear.Year;

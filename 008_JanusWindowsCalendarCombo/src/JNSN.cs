@@ -5,7 +5,7 @@ namespace Janus.Windows.CalendarCombo
 	using System.Drawing.Drawing2D;
 	using System.Windows.Forms;
 
-	internal class JNSN
+	internal class ComboButton
 	{
 		private int arrowDirection;
 		private Control owner;
@@ -15,7 +15,7 @@ namespace Janus.Windows.CalendarCombo
 		private bool visibleButton = true;
 		internal int FixedHeight = 0;
 
-		public JNSN(Control owner, int arrowDirection)
+		public ComboButton(Control owner, int arrowDirection)
 		{
 			if (owner == null)
 				throw new ArgumentNullException();

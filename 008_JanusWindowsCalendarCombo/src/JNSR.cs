@@ -70,7 +70,7 @@ namespace Janus.Windows.CalendarCombo
 		protected internal override void Drop(Rectangle rect, object owner, int columns, int rows)
 		{
 			this.m_dropped = true;
-			this.m_Owner = (JNSE)owner;
+			this.m_Owner = (IDropDownOwner)owner;
 			ComputeDroppedControlSize(columns, rows);
 			base.ClearSelected();
 			base.RefreshItems(true);

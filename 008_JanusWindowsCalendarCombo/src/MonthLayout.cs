@@ -23,7 +23,7 @@ namespace Janus.Windows.CalendarCombo
 		private JNSK[,] days;
 		private Size monthSize;
 
-		private JNSC dateRange;
+		private DateRange dateRange;
 		private Rectangle titleBounds;
 		private Rectangle daysBounds;
 		private Size cellSize;
@@ -169,7 +169,7 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 
-		internal JNSC DateRange
+		internal DateRange DateRange
 		{
 			get
 			{
@@ -199,7 +199,7 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		internal JNSK GetDayAt(DateTime date)
 		{
-			if (date >= dateRange.dt && date <= dateRange.b) 
+			if (date >= dateRange.lowerDate && date <= dateRange.upperDate) 
 			{
 				int dayCount;
 				if (date.Month == firstDate.Month)

@@ -32,3 +32,8 @@ namespace Janus.Windows.CalendarCombo
         }
     }
 }
+
+namespace Janus.Windows.CalendarCombo
+{
+    public delegate void ParseEventHandler(object sender, ParseEventArgs e);
+}
