@@ -468,7 +468,7 @@ Public Class Emails
                 ' without a To address still only shows the draft.
                 olMail.Display()
             ElseIf sendOrPreview = emailAction.eSend Then
-                olMail.Send()
+                CType(olMail, Microsoft.Office.Interop.Outlook._MailItem).Send()
             Else
                 olMail.Display()
             End If
@@ -664,7 +664,7 @@ Public Class Emails
                 olMail.Display()
             ElseIf sendOrPreview = emailAction.eSend Then
                 ' Sends even when emailTo is empty.
-                olMail.Send()
+                CType(olMail, Microsoft.Office.Interop.Outlook._MailItem).Send()
             Else
                 olMail.Display()
             End If
@@ -742,7 +742,7 @@ Public Class Emails
                 mAttachment = Nothing
             End If
 
-            olMail.Send()
+            CType(olMail, Microsoft.Office.Interop.Outlook._MailItem).Send()
             olApp = Nothing
             Return strError
 
