@@ -6,13 +6,16 @@ Imports ZallaLix
 
 Public Class TestDBConnectionTests
     ''' <summary>
-    ''' Stores the server, database, login and password the way the setup programs do (encrypted in
-    ''' SRConfig.xml) and loads them into clsSYSATRAGlobal the way TalneVio does at start.
+    ''' Stores the settings the way SRNetworkSetup does (the config folder in the registry, the
+    ''' server, database, login and password encrypted in its SRConfig.xml) and loads them into
+    ''' clsSYSATRAGlobal the way TalneVio does at start.
     ''' </summary>
     Friend Shared Sub LoadStoredSettings(ByVal server As String, ByVal database As String)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "ZallaLixTests" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(folder)
-        SYSATRAConfigFunctions.m_ConfigFilePath = folder
+        Dim reg As New RalneTo.SRCRegEdit("ZallaLixTests", "App" & Guid.NewGuid.ToString("N"))
+        reg.RegistryWriteKey("Database", "NetworkServer", folder, False)
+        SYSATRAConfigFunctions.m_ConfigFilePath = reg.RegistryReadNetworkServer()
         Call (New SYSATRAConfigFunctions).writeXMLFile(folder & "\SRConfig.xml", database, "sa", "secret", server)
 
         clsSYSATRAGlobal.DBDecryptLogin = SYSATRAConfigFunctions.SRConfigReadKey("Login", True, True)
