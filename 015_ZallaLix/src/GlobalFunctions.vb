@@ -63,8 +63,9 @@ Public Module GlobalFunctions
 			Return "NULL"
 		End If
 
-		' Returns the original text wrapped in single quotes, without reformatting it.
-		Return CStr(IIf(str = vbNullString, "NULL", "'" & str & "'"))
+		' Returns the original text without reformatting it; the data layer hands it to a DateTime
+		' parameter, which takes no quotes.
+		Return CStr(IIf(str = vbNullString, "NULL", str))
 	End Function
 
     ''' <summary>Cleans up field to value that will be recognized by SQL. Note false is an inserted value even if field is empty</summary>
