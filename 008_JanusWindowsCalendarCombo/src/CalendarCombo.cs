@@ -850,7 +850,7 @@ namespace Janus.Windows.CalendarCombo
 				{
 					Rectangle cDraw=Rectangle.Inflate(jElem.Bounds,0,0);
 					string cString=jElem.GetText(currentValue,isNullDate);
-					StringFormat cFormat=jElem.Format;
+					StringFormat cFormat=jElem.DrawFormat;
 					if(RightToLeft==RightToLeft.Yes)
 						cFormat.FormatFlags|=StringFormatFlags.DirectionRightToLeft;
 					if(jElem.IsEditing() && Focused)

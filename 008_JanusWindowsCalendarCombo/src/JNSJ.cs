@@ -119,9 +119,8 @@ namespace Janus.Windows.CalendarCombo
 		/// Year needs 4 typed characters and most parts need 2. A month name is complete when its
 		/// whole text is typed, or when two non-letter characters are typed.
 		/// </summary>
-		public bool IsComplete
+		public bool IsComplete()
 		{
-			get
 			{
 				switch(m_type)
 				{
@@ -183,9 +182,8 @@ namespace Janus.Windows.CalendarCombo
 			set {m_type = value;}
 		}
 
-        public bool IsEditable
+        public bool IsEditable()
         {
-            get
             {
                 switch (m_type)
                 {
@@ -506,7 +504,7 @@ namespace Janus.Windows.CalendarCombo
 			set
 			{
                 // Non-editable parts can never become selected.
-                if (!IsEditable)
+                if (!IsEditable())
 				{
 					return;
 				}
