@@ -1,0 +1,229 @@
+// Stands in for the Janus tab control (namespace Janus.Windows.UI.Tab): UITab on a TabControl,
+// UITabPage on a TabPage, their page collection and TabEventArgs. TabPages holds every page;
+// a page whose TabVisible is False stays in it but shows no tab. Selecting a page raises
+// SelectedTabChanged. ShowTabs False hides the tab strip and lets the pages fill the control.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Janus.Windows.UI.Tab
+{
+    public enum TabVisualStyle
+    {
+        Standard,
+        Office2003,
+        OneNote2003
+    }
+
+    public class TabEventArgs : EventArgs
+    {
+        public TabEventArgs(UITabPage page)
+        {
+            Page = page;
+        }
+
+        public UITabPage Page { get; }
+    }
+
+    public delegate void TabEventHandler(object sender, TabEventArgs e);
+
+    public class UITab : TabControl, ISupportInitialize
+    {
+        private bool showTabs = true;
+        private bool arranging;
+        private UITabPage raisedFor;
+
+        public UITab()
+        {
+            TabPages = new UITabPageCollection(this);
+        }
+
+        public event TabEventHandler SelectedTabChanged;
+
+        public new UITabPageCollection TabPages { get; }
+
+        public TabVisualStyle VisualStyle { get; set; }
+
+        public UIFormatStyle TabStripFormatStyle { get; } = new UIFormatStyle();
+
+        public bool MultiLine
+        {
+            get { return Multiline; }
+            set { Multiline = value; }
+        }
+
+        public bool ShowTabs
+        {
+            get { return showTabs; }
+            set
+            {
+                showTabs = value;
+                foreach (TabPage page in base.TabPages) page.Bounds = DisplayRectangle;
+                Invalidate();
+            }
+        }
+
+        public override Rectangle DisplayRectangle
+        {
+            get { return showTabs ? base.DisplayRectangle : ClientRectangle; }
+        }
+
+        // The selected page's place among all the pages, hidden tabs included.
+        public new int SelectedIndex
+        {
+            get { return TabPages.IndexOf(SelectedTab); }
+            set
+            {
+                UITabPage page = value >= 0 && value < TabPages.Count ? TabPages[value] : null;
+                if (page == null || !page.TabVisible) base.SelectedIndex = -1;
+                else base.SelectedTab = page;
+            }
+        }
+
+        public new UITabPage SelectedTab
+        {
+            get { return base.SelectedTab as UITabPage; }
+            set { base.SelectedTab = value; }
+        }
+
+        public void BeginInit()
+        {
+        }
+
+        public void EndInit()
+        {
+        }
+
+        protected override void OnSelectedIndexChanged(EventArgs e)
+        {
+            if (arranging) return;
+            if (SelectedTab != null) SelectedTab.Visible = true;
+            base.OnSelectedIndexChanged(e);
+            if (SelectedTab == raisedFor) return;
+            raisedFor = SelectedTab;
+            SelectedTabChanged?.Invoke(this, new TabEventArgs(SelectedTab));
+        }
+
+        // A page added through Controls joins TabPages.
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            if (!arranging && e.Control is UITabPage page && TabPages.IndexOf(page) < 0) TabPages.Add(page);
+        }
+
+        internal void TabPagesRemove(UITabPage page)
+        {
+            base.TabPages.Remove(page);
+        }
+
+        // Shows the tabs of the pages whose TabVisible is True, in the order of TabPages.
+        internal void ShowPageTabs()
+        {
+            UITabPage selected = SelectedTab;
+            int shown = 0;
+            arranging = true;
+            foreach (UITabPage page in TabPages)
+            {
+                int at = base.TabPages.IndexOf(page);
+                if (!page.TabVisible)
+                {
+                    if (at >= 0) base.TabPages.Remove(page);
+                    continue;
+                }
+                if (at != shown)
+                {
+                    if (at >= 0) base.TabPages.Remove(page);
+                    base.TabPages.Insert(shown, page);
+                }
+                shown++;
+            }
+            arranging = false;
+            if (selected != null && selected.TabVisible && base.SelectedTab != selected) base.SelectedTab = selected;
+        }
+    }
+
+    public class UITabPage : TabPage
+    {
+        private bool tabVisible = true;
+
+        public string Key { get; set; }
+
+        // This page's place in its tab's TabPages.
+        public int Index
+        {
+            get { return Tab == null ? -1 : Tab.TabPages.IndexOf(this); }
+        }
+
+        public bool TabVisible
+        {
+            get { return tabVisible; }
+            set { tabVisible = value; Tab?.ShowPageTabs(); }
+        }
+
+        internal UITab Tab { get; set; }
+    }
+
+    public class UITabPageCollection : IEnumerable
+    {
+        private readonly UITab owner;
+        private readonly List<UITabPage> list = new List<UITabPage>();
+
+        internal UITabPageCollection(UITab owner)
+        {
+            this.owner = owner;
+        }
+
+        public int Count
+        {
+            get { return list.Count; }
+        }
+
+        public UITabPage this[int index]
+        {
+            get { return list[index]; }
+        }
+
+        // Nothing when no page has the key.
+        public UITabPage this[string key]
+        {
+            get { return list.Find(page => page.Key == key); }
+        }
+
+        public void Add(UITabPage page)
+        {
+            if (!list.Contains(page)) list.Add(page);
+            page.Tab = owner;
+            owner.ShowPageTabs();
+        }
+
+        public void AddRange(UITabPage[] pages)
+        {
+            foreach (UITabPage page in pages)
+            {
+                if (!list.Contains(page)) list.Add(page);
+                page.Tab = owner;
+            }
+            owner.ShowPageTabs();
+        }
+
+        public void Remove(UITabPage page)
+        {
+            list.Remove(page);
+            page.Tab = null;
+            owner.TabPagesRemove(page);
+        }
+
+        public int IndexOf(UITabPage page)
+        {
+            return page == null ? -1 : list.IndexOf(page);
+        }
+
+        public IEnumerator GetEnumerator()
+        {
+            return list.GetEnumerator();
+        }
+    }
+}
