@@ -68,7 +68,6 @@ namespace CrystalDecisions.CrystalReports.Engine
     {
         private readonly List<T> items = new List<T>();
         public T this[int index] { get { while (items.Count <= index) items.Add(new T()); return items[index]; } }
-        public int Count => items.Count;
     }
 
     public class ReportDefinition
@@ -86,8 +85,8 @@ namespace CrystalDecisions.CrystalReports.Engine
     public class ReportDocument : Component
     {
         /// <summary>The tables of the data source given to SetDataSource, in order.</summary>
-        public List<DataTable> Tables { get; } = new List<DataTable>();
-        public string FileName { get; private set; } = "";
+        internal readonly List<DataTable> Tables = new List<DataTable>();
+        internal string FileName = "";
         public ExportOptions ExportOptions { get; } = new ExportOptions();
         public ReportDefinition ReportDefinition { get; } = new ReportDefinition();
         public DataDefinition DataDefinition { get; } = new DataDefinition();
@@ -107,7 +106,7 @@ namespace CrystalDecisions.CrystalReports.Engine
         internal string Title => Path.GetFileNameWithoutExtension(FileName.Replace('\\', '/')) is var n && n != "" ? n : GetType().Name;
 
         /// <summary>The report as text lines: its name, then for each table its name, column names and rows.</summary>
-        public IEnumerable<string> TextLines()
+        internal IEnumerable<string> TextLines()
         {
             yield return Title;
             foreach (var t in Tables)

@@ -30,16 +30,12 @@ namespace Microsoft.Office.Interop.Excel
         public Range Range(object Cell1, object Cell2 = null) => ActiveSheet.Range(Cell1, Cell2);
     }
 
-    public class Workbooks : IEnumerable
+    public class Workbooks
     {
         private readonly Application app;
         private readonly List<Workbook> list = new List<Workbook>();
         internal Workbook Active;
         internal Workbooks(Application app) { this.app = app; }
-
-        public int Count => list.Count;
-        public Workbook this[object index] => index is string s ? list.First(w => string.Equals(w.Name, s, StringComparison.OrdinalIgnoreCase)) : list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
 
         /// <summary>A new workbook: three empty sheets, or a copy of the template file's sheets.</summary>
         public Workbook Add(object Template = null)
@@ -68,13 +64,10 @@ namespace Microsoft.Office.Interop.Excel
     {
         private readonly Workbooks owner;
         internal Workbook(Workbooks owner, string name) { this.owner = owner; Name = name; Worksheets = new Sheets(); }
-        public string Name { get; private set; }
-        public string FullName { get; internal set; }
-        public Sheets Worksheets { get; }
+        internal string Name, FullName;
+        internal Sheets Worksheets { get; }
         public Sheets Sheets => Worksheets;
         public Worksheet ActiveSheet { get; internal set; }
-
-        public void Activate() => owner.Active = this;
 
         public void SaveAs(object Filename, object FileFormat = null)
         {
@@ -94,7 +87,7 @@ namespace Microsoft.Office.Interop.Excel
         }
 
         /// <summary>Prints every sheet's used cells, a row a line.</summary>
-        public void PrintOut() => Printing.Print(Worksheets.Cast<Worksheet>().SelectMany(ws => ws.TextLines()).ToList());
+        public void PrintOut() => Printing.Print(Worksheets.List.SelectMany(ws => ws.TextLines()).ToList());
 
         internal void Read(string path)
         {
@@ -106,14 +99,13 @@ namespace Microsoft.Office.Interop.Excel
         }
     }
 
-    public class Sheets : IEnumerable
+    public class Sheets
     {
-        private readonly List<Worksheet> list = new List<Worksheet>();
-        internal void Add(Worksheet ws) { list.Add(ws); if (ws.Parent.ActiveSheet == null) ws.Parent.ActiveSheet = ws; }
-        public int Count => list.Count;
+        internal readonly List<Worksheet> List = new List<Worksheet>();
+        internal void Add(Worksheet ws) { List.Add(ws); if (ws.Parent.ActiveSheet == null) ws.Parent.ActiveSheet = ws; }
+        public int Count => List.Count;
         /// <summary>1-based index or sheet name.</summary>
-        public Worksheet this[object index] => index is string s ? list.First(w => string.Equals(w.Name, s, StringComparison.OrdinalIgnoreCase)) : list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
+        public Worksheet this[object index] => index is string s ? List.First(w => string.Equals(w.Name, s, StringComparison.OrdinalIgnoreCase)) : List[Convert.ToInt32(index) - 1];
     }
 
     internal class Cell
@@ -140,20 +132,13 @@ namespace Microsoft.Office.Interop.Excel
 
     public class Shape
     {
-        public string Name { get; internal set; }
-        public string FileName { get; internal set; }
-        public double Left { get; set; }
-        public double Top { get; set; }
-        public double Width { get; set; }
-        public double Height { get; set; }
+        internal string Name, FileName;
+        internal double Left, Top, Width, Height;
     }
 
-    public class Shapes : IEnumerable
+    public class Shapes
     {
         internal readonly List<Shape> List = new List<Shape>();
-        public int Count => List.Count;
-        public Shape this[object index] => List[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => List.GetEnumerator();
         public Shape AddPicture(string Filename, object LinkToFile, object SaveWithDocument, double Left, double Top, double Width, double Height)
         {
             if (!File.Exists(Filename)) throw new COMException("Unable to get the Insert property of the Picture class");
@@ -169,7 +154,7 @@ namespace Microsoft.Office.Interop.Excel
         internal readonly Dictionary<int, double> ColumnWidths = new Dictionary<int, double>();
         internal Worksheet(Workbook parent, string name) { Parent = parent; Name = name; }
 
-        public Workbook Parent { get; }
+        internal Workbook Parent { get; }
         public string Name { get; set; }
         public PageSetup PageSetup { get; } = new PageSetup();
         public Shapes Shapes { get; } = new Shapes();
@@ -178,7 +163,6 @@ namespace Microsoft.Office.Interop.Excel
 
         public Range Cells => new Range(this, 1, 1, Excel.Range.MaxRow, Excel.Range.MaxCol);
         public Range Columns => new Range(this, 1, 1, Excel.Range.MaxRow, Excel.Range.MaxCol, Excel.Range.View.Columns);
-        public Range Rows => new Range(this, 1, 1, Excel.Range.MaxRow, Excel.Range.MaxCol, Excel.Range.View.Rows);
 
         /// <summary>From the first to the last row and column holding a value (A1 when the sheet is empty).</summary>
         public Range UsedRange
@@ -246,7 +230,7 @@ namespace Microsoft.Office.Interop.Excel
         public object Color { get => range.First?.Color ?? 0; set => range.Each(c => c.Color = value); }
     }
 
-    public class Range : IEnumerable
+    public class Range
     {
         internal const int MaxRow = 65536, MaxCol = 256;
         internal enum View { Cells, Rows, Columns }
@@ -258,13 +242,11 @@ namespace Microsoft.Office.Interop.Excel
         internal Cell First => Sheet.CellAt(R1, C1, false);
         internal void Each(Action<Cell> a) { for (int r = R1; r <= R2; r++) for (int c = C1; c <= C2; c++) a(Sheet.CellAt(r, c, true)); }
 
-        public Worksheet Worksheet => Sheet;
         public int Row => R1;
         public int Column => C1;
         public int Count => view == View.Rows ? R2 - R1 + 1 : view == View.Columns ? C2 - C1 + 1 : (R2 - R1 + 1) * (C2 - C1 + 1);
         public Range Rows => new Range(Sheet, R1, C1, R2, C2, View.Rows);
         public Range Columns => new Range(Sheet, R1, C1, R2, C2, View.Columns);
-        public Range Cells => new Range(Sheet, R1, C1, R2, C2);
         public Font Font => new Font(this);
         // Standard column width and row height, in points.
         public double Left => (C1 - 1) * 48.0;
@@ -276,7 +258,6 @@ namespace Microsoft.Office.Interop.Excel
             get => First?.Value;
             set => Each(c => c.Value = value is string s && s == "" ? null : value);
         }
-        public object Value2 { get => Value; set => Value = value; }
         /// <summary>The first cell's value as shown.</summary>
         public string Text => Display(First?.Value);
 
@@ -294,11 +275,6 @@ namespace Microsoft.Office.Interop.Excel
                 int w = C2 - C1 + 1, rr = R1 + (i - 1) / w, cc = C1 + (i - 1) % w;
                 return new Range(Sheet, rr, cc, rr, cc);
             }
-        }
-
-        public IEnumerator GetEnumerator()
-        {
-            for (int r = R1; r <= R2; r++) for (int c = C1; c <= C2; c++) yield return new Range(Sheet, r, c, r, c);
         }
 
         /// <summary>Widens each column of the range to its longest shown value.</summary>
@@ -404,7 +380,7 @@ namespace Microsoft.Office.Interop.Excel
                 if (!styles.Contains(k)) styles.Add(k);
                 return "s" + (styles.IndexOf(k) + 1);
             }
-            var sheets = wb.Worksheets.Cast<Worksheet>().Select(ws => new XElement(Ss + "Worksheet", new XAttribute(Ss + "Name", ws.Name),
+            var sheets = wb.Worksheets.List.Select(ws => new XElement(Ss + "Worksheet", new XAttribute(Ss + "Name", ws.Name),
                 new XElement(Ss + "Table",
                     ws.ColumnWidths.OrderBy(w => w.Key).Select(w => new XElement(Ss + "Column", new XAttribute(Ss + "Index", w.Key), new XAttribute(Ss + "Width", w.Value))),
                     ws.Cells_.Where(c => !Range.IsEmpty(c.Value.Value) || Style(c.Value) != null).GroupBy(c => c.Key.Row).Select(g => new XElement(Ss + "Row", new XAttribute(Ss + "Index", g.Key),

@@ -79,17 +79,16 @@ namespace Microsoft.Office.Interop.Outlook
         public Folders Folders => new Folders(this);
     }
 
-    public class Folders : IEnumerable
+    public class Folders
     {
         private readonly List<MAPIFolder> list;
         internal Folders(MAPIFolder parent) { list = Directory.GetDirectories(parent.Dir).OrderBy(d => d).Select(d => new MAPIFolder(d)).ToList(); }
         public int Count => list.Count;
         // 1-based, as in Outlook.
         public MAPIFolder this[object index] => index is string s ? list.First(f => string.Equals(f.Name, s, StringComparison.OrdinalIgnoreCase)) : list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
     }
 
-    public class Items : IEnumerable
+    public class Items
     {
         private readonly MAPIFolder folder;
         private List<OutlookItem> list;
@@ -100,7 +99,6 @@ namespace Microsoft.Office.Interop.Outlook
         public bool IncludeRecurrences { get; set; }
         // 1-based index, or the subject of the item.
         public object this[object index] => index is string s ? list.FirstOrDefault(i => i.Get("Subject") as string == s) : list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
 
         public void Sort(string property, object descending = null)
         {
@@ -164,15 +162,14 @@ namespace Microsoft.Office.Interop.Outlook
 
     public class UserProperty
     {
-        public string Name { get; internal set; }
-        public OlUserPropertyType Type { get; internal set; }
+        internal string Name;
+        internal OlUserPropertyType Type;
         public object Value { get; set; }
     }
 
-    public class UserProperties : IEnumerable
+    public class UserProperties
     {
         internal readonly List<UserProperty> List = new List<UserProperty>();
-        public int Count => List.Count;
         public UserProperty Find(string name, object custom = null) => List.FirstOrDefault(p => string.Equals(p.Name, name, StringComparison.OrdinalIgnoreCase));
         public UserProperty this[object index] => index is string s ? Find(s) : List[Convert.ToInt32(index) - 1];
         public UserProperty Add(string name, OlUserPropertyType type, object addToFolderFields = null, object displayFormat = null)
@@ -181,20 +178,16 @@ namespace Microsoft.Office.Interop.Outlook
             List.Add(p);
             return p;
         }
-        public IEnumerator GetEnumerator() => List.GetEnumerator();
     }
 
     public class Attachment
     {
-        public string PathName { get; internal set; }
-        public string DisplayName { get; internal set; }
-        public string FileName => Path.GetFileName(PathName);
+        internal string PathName, DisplayName;
     }
 
-    public class Attachments : IEnumerable
+    public class Attachments
     {
         internal readonly List<Attachment> List = new List<Attachment>();
-        public int Count => List.Count;
         public Attachment Add(object source, object type = null, object position = null, object displayName = null)
         {
             var path = Convert.ToString(source);
@@ -203,7 +196,6 @@ namespace Microsoft.Office.Interop.Outlook
             List.Add(a);
             return a;
         }
-        public IEnumerator GetEnumerator() => List.GetEnumerator();
     }
 
     public class RecurrencePattern
@@ -368,15 +360,11 @@ namespace Microsoft.Office.Interop.Outlook
         public DateTime Start { get => (DateTime)(Get("Start") ?? DateTime.Today); set => Set("Start", value); }
         public DateTime End { get => (DateTime)(Get("End") ?? Start.AddMinutes(30)); set => Set("End", value); }
         public int Duration { get => (int)(End - Start).TotalMinutes; set => End = Start.AddMinutes(value); }
-        public string Location { get => S("Location"); set => Set("Location", value); }
         public OlImportance Importance { get => (OlImportance)Convert.ToInt32(Get("Importance") ?? 1); set => Set("Importance", (int)value); }
-        public OlSensitivity Sensitivity { get => (OlSensitivity)Convert.ToInt32(Get("Sensitivity") ?? 0); set => Set("Sensitivity", (int)value); }
-        public bool AllDayEvent { get => (bool)(Get("AllDayEvent") ?? false); set => Set("AllDayEvent", value); }
         public bool ReminderSet { get => (bool)(Get("ReminderSet") ?? false); set => Set("ReminderSet", value); }
         public int ReminderMinutesBeforeStart { get => Convert.ToInt32(Get("ReminderMinutesBeforeStart") ?? 15); set => Set("ReminderMinutesBeforeStart", value); }
         public bool IsRecurring => (bool)(Get("IsRecurring") ?? false);
         public RecurrencePattern GetRecurrencePattern() { Set("IsRecurring", true); return new RecurrencePattern(this); }
-        public void ClearRecurrencePattern() => Set("IsRecurring", false);
     }
 
     public class TaskItem : OutlookItem
@@ -384,7 +372,6 @@ namespace Microsoft.Office.Interop.Outlook
         public TaskItem() : base("IPM.Task") { }
         protected override string DefaultFolder => "Tasks";
         public DateTime DueDate { get => (DateTime)(Get("DueDate") ?? new DateTime(4501, 1, 1)); set => Set("DueDate", value); }
-        public DateTime StartDate { get => (DateTime)(Get("StartDate") ?? new DateTime(4501, 1, 1)); set => Set("StartDate", value); }
         public bool Complete { get => (bool)(Get("Complete") ?? false); set => Set("Complete", value); }
         public bool ReminderSet { get => (bool)(Get("ReminderSet") ?? false); set => Set("ReminderSet", value); }
         public DateTime ReminderTime { get => (DateTime)(Get("ReminderTime") ?? new DateTime(4501, 1, 1)); set => Set("ReminderTime", value); }
@@ -403,13 +390,9 @@ namespace Microsoft.Office.Interop.Outlook
         string BCC { get; set; }
         string Subject { get; set; }
         string Body { get; set; }
-        string HTMLBody { get; set; }
-        string EntryID { get; }
         Attachments Attachments { get; }
-        UserProperties UserProperties { get; }
         void Display(object Modal = null);
         void Send();
-        void Save();
         void SaveAs(string Path, object Type = null);
     }
     public interface MailItem : _MailItem { new event ItemEvents_10_SendEventHandler Send; }
@@ -422,15 +405,13 @@ namespace Microsoft.Office.Interop.Outlook
         public string To { get => S("To"); set => Set("To", value); }
         public string CC { get => S("CC"); set => Set("CC", value); }
         public string BCC { get => S("BCC"); set => Set("BCC", value); }
-        public string HTMLBody { get => S("HTMLBody"); set => Set("HTMLBody", value); }
         public Attachments Attachments { get; } = new Attachments();
-        /// <summary>True once the program has shown the message (there is no window to show it in).</summary>
-        public bool Displayed { get; private set; }
 
         private ItemEvents_10_SendEventHandler send;
         event ItemEvents_10_SendEventHandler MailItem.Send { add => send += value; remove => send -= value; }
 
-        public void Display(object Modal = null) { Displayed = true; }
+        /// <summary>There is no window to show the message in.</summary>
+        public void Display(object Modal = null) { }
 
         /// <summary>Raises Send; unless a handler cancels, the message is filed in Sent Items.</summary>
         public void Send()

@@ -28,20 +28,18 @@ namespace Microsoft.Office.Interop.Word
 
         public void Quit(object SaveChanges = null, object OriginalFormat = null, object RouteDocument = null)
         {
-            foreach (var d in Documents.Cast<Document>().ToList()) d.Close(SaveChanges);
+            foreach (var d in Documents.List.ToList()) d.Close(SaveChanges);
         }
     }
 
-    public class Documents : IEnumerable
+    public class Documents
     {
         private readonly Application app;
         private readonly List<Document> list = new List<Document>();
         internal Document Active;
         internal Documents(Application app) { this.app = app; }
 
-        public int Count => list.Count;
-        public Document this[object index] => list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
+        internal List<Document> List => list;
 
         /// <summary>A new document holding the template's text, or empty.</summary>
         public Document Add(object Template = null, object NewTemplate = null, object DocumentType = null, object Visible = null)
@@ -69,8 +67,7 @@ namespace Microsoft.Office.Interop.Word
         internal readonly StringBuilder Text = new StringBuilder();
         internal Document(Application app, string name) { App = app; Name = name; }
 
-        public string Name { get; private set; }
-        public string FullName { get; private set; }
+        internal string Name, FullName;
         public Range Content => new Range(this, 0, Text.Length);
         /// <summary>The stories of the document: here only its main text.</summary>
         public IEnumerable StoryRanges => new[] { Content };
@@ -120,24 +117,22 @@ namespace Microsoft.Office.Interop.Word
     public class Sections
     {
         private static readonly Section Only = new Section();
-        public int Count => 1;
         public Section this[object index] => Convert.ToInt32(index) == 1 ? Only : throw new COMException("The requested member of the collection does not exist.");
     }
 
     public class InlineShape
     {
-        public string FileName { get; internal set; }
+        internal string FileName;
         public int Type => 3; // a picture
         public float Width { get; set; }
         public float Height { get; set; }
     }
 
-    public class InlineShapes : IEnumerable
+    public class InlineShapes
     {
         private readonly List<InlineShape> list = new List<InlineShape>();
         public int Count => list.Count;
         public InlineShape this[object index] => list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
         public InlineShape AddPicture(string FileName, object LinkToFile = null, object SaveWithDocument = null, object Range = null)
         {
             if (!File.Exists(FileName)) throw new COMException("The file could not be found.");
@@ -148,12 +143,11 @@ namespace Microsoft.Office.Interop.Word
     }
 
     /// <summary>Floating shapes; a text document has none.</summary>
-    public class Shapes : IEnumerable
+    public class Shapes
     {
         private readonly List<object> list = new List<object>();
         public int Count => list.Count;
         public object this[object index] => list[Convert.ToInt32(index) - 1];
-        public IEnumerator GetEnumerator() => list.GetEnumerator();
     }
 
     public class Range
@@ -162,8 +156,7 @@ namespace Microsoft.Office.Interop.Word
         private Find find;
         internal Range(Document doc, int start, int end) { Doc = doc; Start = start; End = end; }
 
-        public int Start { get; internal set; }
-        public int End { get; internal set; }
+        internal int Start, End;
         public Find Find => find ?? (find = new Find(this));
         /// <summary>The next story of the same kind: the main text has none.</summary>
         public Range NextStoryRange => null;
@@ -180,8 +173,6 @@ namespace Microsoft.Office.Interop.Word
 
         /// <summary>What Word tells of the range; 2 and 3 (the section number at its end and start) are 1.</summary>
         public object Information(int Type) => Type == 2 || Type == 3 ? (object)1 : throw new COMException("Information type " + Type + " is not available.");
-
-        public void Select() { Doc.Activate(); Doc.App.Selection.Set(Start, End); }
     }
 
     public class Find
@@ -194,7 +185,6 @@ namespace Microsoft.Office.Interop.Word
         public bool Forward { get; set; } = true;
         public int Wrap { get; set; }
         public bool MatchWildcards { get; set; }
-        public bool MatchCase { get; set; }
         public bool Found { get; private set; }
 
         public void ClearFormatting() { }
@@ -204,7 +194,7 @@ namespace Microsoft.Office.Interop.Word
         public bool Execute(object FindText = null)
         {
             if (FindText is string t) Text = t;
-            var regex = new Regex(MatchWildcards ? Wildcards(Text) : Regex.Escape(Text), RegexOptions.Singleline | (MatchCase || MatchWildcards ? RegexOptions.None : RegexOptions.IgnoreCase));
+            var regex = new Regex(MatchWildcards ? Wildcards(Text) : Regex.Escape(Text), RegexOptions.Singleline | (MatchWildcards ? RegexOptions.None : RegexOptions.IgnoreCase));
             var text = range.Doc.Text.ToString();
             Match m;
             if (!narrowed)
@@ -254,7 +244,7 @@ namespace Microsoft.Office.Interop.Word
         internal void MoveTo(int p) { start = end = p; }
         private Document Doc => app.ActiveDocument;
 
-        public string Text => Doc.Text.ToString(start, end - start);
+        private string Text => Doc.Text.ToString(start, end - start);
 
         /// <summary>Unit 6 (wdStory) moves to the start of the document; Extend 1 keeps the other end.</summary>
         public int HomeKey(object Unit = null, object Extend = null) { if (Convert.ToInt32(Extend ?? 0) == 1) start = 0; else MoveTo(0); return 0; }
