@@ -262,8 +262,8 @@ namespace Microsoft.Office.Interop.Outlook
         internal void Write(string path)
         {
             var x = new XElement("item", new XAttribute("type", GetType().Name),
-                props.Where(p => p.Value != null).Select(p => new XElement("p", new XAttribute("n", p.Key), new XAttribute("t", p.Value.GetType().FullName), ToText(p.Value))),
-                UserProperties.List.Select(u => new XElement("u", new XAttribute("n", u.Name), new XAttribute("k", (int)u.Type), new XAttribute("t", (u.Value ?? "").GetType().FullName), ToText(u.Value ?? ""))));
+                props.Where(p => p.Value != null && !(p.Value is DBNull)).Select(p => new XElement("p", new XAttribute("n", p.Key), new XAttribute("t", p.Value.GetType().FullName), ToText(p.Value))),
+                UserProperties.List.Select(u => new XElement("u", new XAttribute("n", u.Name), new XAttribute("k", (int)u.Type), new XAttribute("t", OrEmpty(u.Value).GetType().FullName), ToText(OrEmpty(u.Value)))));
             WriteExtra(x);
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(path)));
             x.Save(path);
@@ -271,6 +271,7 @@ namespace Microsoft.Office.Interop.Outlook
         protected virtual void WriteExtra(XElement x) { }
         protected virtual void ReadExtra(XElement x) { }
 
+        private static object OrEmpty(object v) => v == null || v is DBNull ? "" : v;
         private static string ToText(object v) => v is DateTime d ? d.ToString("o") : Convert.ToString(v, CultureInfo.InvariantCulture);
         private static object FromText(string type, string text) =>
             type == typeof(DateTime).FullName ? DateTime.Parse(text, CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind) : Convert.ChangeType(text, Type.GetType(type), CultureInfo.InvariantCulture);
