@@ -111,7 +111,7 @@ namespace Janus.Windows.UI.CommandBars
             set { Enabled = value ? InheritableBoolean.True : InheritableBoolean.False; }
         }
 
-        public bool IsVisible
+        internal bool IsVisible
         {
             get { return Resolve(visible, Master?.IsVisible, true); }
         }
@@ -119,6 +119,7 @@ namespace Janus.Windows.UI.CommandBars
         public bool IsChecked
         {
             get { return Resolve(isChecked, Master?.IsChecked, false); }
+            set { Checked = value ? InheritableBoolean.True : InheritableBoolean.False; }
         }
 
         // The collection, bar, menu or manager this command was added to.
@@ -281,12 +282,6 @@ namespace Janus.Windows.UI.CommandBars
                 command.Owner = owner;
                 list.Add(command);
             }
-            ListChanged?.Invoke(this, EventArgs.Empty);
-        }
-
-        public void Clear()
-        {
-            list.Clear();
             ListChanged?.Invoke(this, EventArgs.Empty);
         }
 

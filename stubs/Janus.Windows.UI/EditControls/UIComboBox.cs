@@ -221,14 +221,14 @@ namespace Janus.Windows.EditControls
             owner.BaseItems.Clear();
         }
 
-        public int IndexOf(UIComboBoxItem item)
+        internal int IndexOf(UIComboBoxItem item)
         {
             for (int i = 0; i < Count; i++)
                 if (owner.ItemAt(i) == item) return i;
             return -1;
         }
 
-        public int IndexOfValue(object value)
+        internal int IndexOfValue(object value)
         {
             for (int i = 0; i < Count; i++)
                 if (SameValue(owner.ItemAt(i).Value, value)) return i;

@@ -107,16 +107,27 @@ namespace Janus.Windows.UI.Tab
             SelectedTabChanged?.Invoke(this, new TabEventArgs(SelectedTab));
         }
 
+        // The selected page shows, also where the designer hid it.
+        protected override void OnCreateControl()
+        {
+            base.OnCreateControl();
+            if (SelectedTab != null) SelectedTab.Visible = true;
+        }
+
+        internal void SelectFirst()
+        {
+            if (base.TabPages.Count == 0) return;
+            arranging = true;
+            base.SelectedIndex = 0;
+            arranging = false;
+            raisedFor = SelectedTab;
+        }
+
         // A page added through Controls joins TabPages.
         protected override void OnControlAdded(ControlEventArgs e)
         {
             base.OnControlAdded(e);
             if (!arranging && e.Control is UITabPage page && TabPages.IndexOf(page) < 0) TabPages.Add(page);
-        }
-
-        internal void TabPagesRemove(UITabPage page)
-        {
-            base.TabPages.Remove(page);
         }
 
         // Shows the tabs of the pages whose TabVisible is True, in the order of TabPages.
@@ -192,31 +203,28 @@ namespace Janus.Windows.UI.Tab
             get { return list.Find(page => page.Key == key); }
         }
 
-        public void Add(UITabPage page)
+        internal void Add(UITabPage page)
         {
             if (!list.Contains(page)) list.Add(page);
             page.Tab = owner;
             owner.ShowPageTabs();
         }
 
+        // The pages take the order given, also those that came in through the tab's Controls, and
+        // the first of them is selected.
         public void AddRange(UITabPage[] pages)
         {
             foreach (UITabPage page in pages)
             {
-                if (!list.Contains(page)) list.Add(page);
+                list.Remove(page);
+                list.Add(page);
                 page.Tab = owner;
             }
             owner.ShowPageTabs();
+            owner.SelectFirst();
         }
 
-        public void Remove(UITabPage page)
-        {
-            list.Remove(page);
-            page.Tab = null;
-            owner.TabPagesRemove(page);
-        }
-
-        public int IndexOf(UITabPage page)
+        internal int IndexOf(UITabPage page)
         {
             return page == null ? -1 : list.IndexOf(page);
         }

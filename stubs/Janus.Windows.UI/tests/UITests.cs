@@ -69,10 +69,11 @@ namespace Janus.Windows.UI.Tests
             var form = new Form();
             var tab = new UITab();
             var pages = new[] { new UITabPage { Key = "a" }, new UITabPage { Key = "b" }, new UITabPage { Key = "c" } };
-            tab.Controls.Add(pages[0]);
+            tab.Controls.Add(pages[2]);
             tab.TabPages.AddRange(pages);
             form.Controls.Add(tab);
             form.Show();
+            Assert.Same(pages[0], tab.SelectedTab);
             UITabPage changedTo = null;
             tab.SelectedTabChanged += (s, e) => changedTo = e.Page;
 
