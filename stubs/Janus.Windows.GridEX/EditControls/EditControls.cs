@@ -1,0 +1,188 @@
+// Stand-in for the Janus GridEX edit controls (Janus.Windows.GridEX.EditControls: EditBase, EditBox, NumericEditBox,
+// MultiColumnCombo), built on TextBox and ComboBox.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Globalization;
+using System.Windows.Forms;
+
+namespace Janus.Windows.GridEX.EditControls
+{
+    public class EditBase : TextBox
+    {
+        private TextAlignment alignment;
+        public TextAlignment TextAlignment
+        {
+            get => alignment;
+            set
+            {
+                alignment = value;
+                TextAlign = value == TextAlignment.Far ? HorizontalAlignment.Right : value == TextAlignment.Center ? HorizontalAlignment.Center : HorizontalAlignment.Left;
+            }
+        }
+        public ControlStyle ControlStyle { get; } = new ControlStyle();
+        public VisualStyle VisualStyle { get; set; }
+        public Font ButtonFont { get; set; }
+        public bool AutoScroll { get; set; }
+        public Point AutoScrollPosition { get; set; }
+        public Size AutoScrollMinSize { get; set; }
+        public Size AutoScrollMargin { get; set; }
+        public new System.Windows.Forms.BorderStyle BorderStyle { get => base.BorderStyle; set => base.BorderStyle = value; }
+    }
+
+    public class EditBox : EditBase
+    {
+        public ButtonStyle ButtonStyle { get; set; }
+        public string ButtonText { get; set; } = "";
+        public event EventHandler ButtonClick;
+        protected virtual void OnButtonClick(EventArgs e) => ButtonClick?.Invoke(this, e);
+    }
+
+    /// <summary>A text box holding a number: the text is read as a number on leaving and shown in FormatString.</summary>
+    public class NumericEditBox : EditBase
+    {
+        private object value = 0m;
+        public NumericEditBox() { TextAlignment = TextAlignment.Far; ShowValue(); }
+        public NumericEditMode EditMode { get; set; }
+        public NumericEditFormatMask FormatMask { get; set; }
+        public NumericEditNullBehavior NullBehavior { get; set; }
+        private string formatString = "";
+        public string FormatString { get => formatString; set { formatString = value ?? ""; ShowValue(); } }
+        private int decimalDigits = -1;
+        public int DecimalDigits { get => decimalDigits; set { decimalDigits = value; ShowValue(); } }
+        public event EventHandler ValueChanged;
+
+        /// <summary>The number (decimal), or DBNull/0 for an empty box as NullBehavior says.</summary>
+        [Bindable(true)]
+        public object Value
+        {
+            get => value;
+            set
+            {
+                object v = value == null || value is DBNull || (value is string s && s.Trim().Length == 0) ? EmptyValue : value;
+                if (!(v is DBNull) && TryParse(Convert.ToString(v, CultureInfo.CurrentCulture), out decimal d)) v = d;
+                bool changed = !Equals(this.value, v);
+                this.value = v;
+                ShowValue();
+                if (changed) OnValueChanged(EventArgs.Empty);
+            }
+        }
+
+        private object EmptyValue => NullBehavior.ToString().IndexOf("Zero", StringComparison.OrdinalIgnoreCase) >= 0 ? (object)0m : DBNull.Value;
+
+        protected virtual void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
+
+        private void ShowValue()
+        {
+            showing = true;
+            try { ShowText(); } finally { showing = false; }
+        }
+
+        private void ShowText()
+        {
+            if (value is DBNull || value == null) { base.Text = ""; return; }
+            var d = Convert.ToDecimal(value, CultureInfo.CurrentCulture);
+            string fmt = FormatString.Length > 0 ? FormatString
+                : FormatMask == NumericEditFormatMask.Currency || FormatMask == NumericEditFormatMask.CurrencyFormat || FormatMask == NumericEditFormatMask.CurrencyGeneral
+                    ? "C" + (DecimalDigits >= 0 ? DecimalDigits.ToString() : "")
+                : FormatMask == NumericEditFormatMask.Percent ? "P" + (DecimalDigits >= 0 ? DecimalDigits.ToString() : "")
+                : DecimalDigits >= 0 ? "N" + DecimalDigits : "G";
+            base.Text = d.ToString(fmt, CultureInfo.CurrentCulture);
+        }
+
+        /// <summary>Reads typed text as a number; currency signs, group separators and brackets for negatives are allowed.</summary>
+        internal static bool TryParse(string text, out decimal d)
+        {
+            text = (text ?? "").Trim();
+            bool negative = text.StartsWith("(") && text.EndsWith(")");
+            if (negative) text = text.Substring(1, text.Length - 2);
+            text = text.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "").Replace("%", "");
+            bool ok = decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out d);
+            if (ok && negative) d = -d;
+            return ok;
+        }
+
+        public override string Text
+        {
+            get => base.Text;
+            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else base.Text = value; }
+        }
+
+        private bool showing;
+        /// <summary>Typing a number changes Value at once; the text is formatted when the box is left.</summary>
+        protected override void OnTextChanged(EventArgs e)
+        {
+            if (!showing)
+            {
+                object v = TryParse(base.Text, out decimal d) ? d : base.Text.Trim().Length == 0 ? EmptyValue : value;
+                if (!Equals(v, value)) { value = v; OnValueChanged(EventArgs.Empty); }
+            }
+            base.OnTextChanged(e);
+        }
+
+        protected override void OnValidating(CancelEventArgs e)
+        {
+            if (TryParse(base.Text, out decimal d)) Value = d;
+            else if (base.Text.Trim().Length == 0) Value = null;
+            else ShowValue();
+            base.OnValidating(e);
+        }
+    }
+
+    /// <summary>A combo box listing the rows of a grid drop-down; Value is the ValueMember of the chosen row.</summary>
+    public class MultiColumnCombo : ComboBox
+    {
+        private object value;
+        private bool filling;
+        public MultiColumnCombo()
+        {
+            DropDownList = new GridEXDropDown();
+            DropDownList.RowCountChanged += (s, e) => FillItems();
+        }
+        public GridEXDropDown DropDownList { get; }
+        public new object DataSource { get => DropDownList.DataSource; set { DropDownList.DataSource = value; FillItems(); } }
+        public string DataMember { get => DropDownList.DataMember; set { DropDownList.DataMember = value; FillItems(); } }
+        public new string DisplayMember { get => DropDownList.DisplayMember; set { DropDownList.DisplayMember = value; FillItems(); } }
+        public new string ValueMember { get => DropDownList.ValueMember; set => DropDownList.ValueMember = value; }
+        public event EventHandler ValueChanged;
+        public TextAlignment TextAlignment { get; set; }
+        public ControlStyle ControlStyle { get; } = new ControlStyle();
+        public VisualStyle VisualStyle { get; set; }
+        public bool ReadOnly { get; set; }
+
+        /// <summary>The ValueMember of the chosen row; setting it chooses the row holding it (none when no row does).</summary>
+        public object Value
+        {
+            get => value;
+            set
+            {
+                int index = DropDownList.PositionOfValue(value);
+                bool changed = !Equals(this.value, value);
+                this.value = value;
+                filling = true;
+                try { SelectedIndex = index < Items.Count ? index : -1; } finally { filling = false; }
+                if (changed) ValueChanged?.Invoke(this, EventArgs.Empty);
+            }
+        }
+
+        private void FillItems()
+        {
+            filling = true;
+            try
+            {
+                Items.Clear();
+                for (int i = 0; i < DropDownList.RowCount; i++) Items.Add(DropDownList.DisplayAt(i));
+                SelectedIndex = Math.Min(DropDownList.PositionOfValue(value), Items.Count - 1);
+            }
+            finally { filling = false; }
+        }
+
+        protected override void OnSelectedIndexChanged(EventArgs e)
+        {
+            base.OnSelectedIndexChanged(e);
+            if (filling) return;
+            var v = SelectedIndex < 0 ? null : DropDownList.ValueAt(SelectedIndex);
+            if (!Equals(v, value)) { value = v; ValueChanged?.Invoke(this, EventArgs.Empty); }
+        }
+    }
+}

@@ -1,0 +1,717 @@
+// Stand-in for Janus.Windows.GridEX.GridEX, the Janus data grid control. It is built on a DataGridView in virtual
+// mode: the grid reads the rows of its DataSource/DataMember, filters, sorts and groups them as its RootTable says,
+// keeps the current row and the selected rows, and raises the grid's events around display and editing.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+
+namespace Janus.Windows.GridEX
+{
+    public partial class GridEX : UserControl, ISupportInitialize
+    {
+        internal readonly DataGridView view;
+        private GridEXTable rootTable;
+        private object dataSource;
+        private string dataMember = "";
+        private IList list;
+        private PropertyDescriptorCollection props;
+        private List<GridEXRow> rows = new List<GridEXRow>();
+        private int current = -1;
+        private readonly SortedSet<int> selected = new SortedSet<int>();
+        private bool syncing;
+        private int suspend;
+
+        public GridEX()
+        {
+            view = new DataGridView
+            {
+                Dock = DockStyle.Fill, VirtualMode = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
+                AllowUserToResizeRows = false, SelectionMode = DataGridViewSelectionMode.FullRowSelect, MultiSelect = false,
+                AutoGenerateColumns = false, BorderStyle = System.Windows.Forms.BorderStyle.None,
+                BackgroundColor = SystemColors.Window, RowHeadersWidth = 24
+            };
+            Controls.Add(view);
+            view.CellValueNeeded += View_CellValueNeeded;
+            view.CellValuePushed += View_CellValuePushed;
+            view.CellBeginEdit += View_CellBeginEdit;
+            view.CellContentClick += View_CellContentClick;
+            view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit); };
+            view.CellFormatting += View_CellFormatting;
+            view.RowPrePaint += (s, e) => { if (e.RowIndex >= 0 && e.RowIndex < rows.Count) OnFormattingRow(new RowLoadEventArgs(rows[e.RowIndex])); };
+            view.SelectionChanged += View_SelectionChanged;
+            view.ColumnHeaderMouseClick += View_ColumnHeaderMouseClick;
+            view.RowValidated += (s, e) => { if (e.RowIndex < rows.Count && rows[e.RowIndex].pending != null) CommitNewRecord(); };
+            view.DataError += (s, e) => e.ThrowException = false;
+            view.CellDoubleClick += (s, e) => { if (e.RowIndex >= 0 && e.RowIndex < rows.Count) OnRowDoubleClick(new RowActionEventArgs(rows[e.RowIndex])); };
+            view.Click += (s, e) => OnClick(e);
+            view.DoubleClick += (s, e) => OnDoubleClick(e);
+            view.MouseDown += (s, e) => OnMouseDown(e);
+            view.MouseUp += (s, e) => OnMouseUp(e);
+            view.MouseMove += (s, e) => OnMouseMove(e);
+            view.KeyDown += (s, e) => OnKeyDown(e);
+            view.KeyUp += (s, e) => OnKeyUp(e);
+            view.KeyPress += (s, e) => { OnKeyPress(e); if (!e.Handled) IncrementalSearch(e.KeyChar); };
+            view.Enter += (s, e) => OnEnter(e);
+            view.Leave += (s, e) => OnLeave(e);
+            RootTable = new GridEXTable();
+            Layouts = new GridEXLayoutCollection(this);
+            DropDowns = new GridEXDropDownCollection(this);
+            SelectedItems = new GridEXSelectedItemCollection(this);
+        }
+
+        #region Events
+        public event EventHandler SelectionChanged;
+        public event EventHandler CurrentCellChanged;
+        public event EventHandler RowCountChanged;
+        public event EventHandler RecordAdded;
+        public event EventHandler RecordsDeleted;
+        public event EventHandler RecordUpdated;
+        public event CancelEventHandler AddingRecord;
+        public event EditingCellEventHandler EditingCell;
+        public event UpdatingCellEventHandler UpdatingCell;
+        public event ParseEditValueEventHandler ParseEditValue;
+        public event ColumnActionEventHandler CellUpdated;
+        public event ColumnActionEventHandler CellValueChanged;
+        public event ColumnActionEventHandler ColumnButtonClick;
+        public event ColumnActionEventHandler LinkClicked;
+        public event ColumnActionEventHandler ColumnHeaderClick;
+        public event RowLoadEventHandler LoadingRow;
+        public event RowLoadEventHandler FormattingRow;
+        public event RowActionEventHandler RowDoubleClick;
+        public event RowActionEventHandler RowEditCanceled;
+        public event RowActionCancelEventHandler DeletingRecord;
+
+        protected virtual void OnSelectionChanged(EventArgs e) => SelectionChanged?.Invoke(this, e);
+        protected virtual void OnFormattingRow(RowLoadEventArgs e) => FormattingRow?.Invoke(this, e);
+        protected virtual void OnLoadingRow(RowLoadEventArgs e) => LoadingRow?.Invoke(this, e);
+        protected virtual void OnRowDoubleClick(RowActionEventArgs e) => RowDoubleClick?.Invoke(this, e);
+        #endregion
+
+        /// <summary>Settings made between BeginInit and EndInit (the designer's) take effect together at EndInit.</summary>
+        public void BeginInit() => suspend++;
+        public void EndInit()
+        {
+            if (suspend > 0) suspend--;
+            if (suspend == 0) { RebuildColumns(); Refetch(); }
+        }
+
+        #region Binding and structure
+        public GridEXTable RootTable
+        {
+            get => rootTable;
+            set { rootTable = value ?? new GridEXTable(); rootTable.grid = this; RebuildColumns(); Refetch(); }
+        }
+
+        [AttributeProvider(typeof(IListSource))]
+        public object DataSource
+        {
+            get => dataSource;
+            set { dataSource = value; Bind(); }
+        }
+
+        public string DataMember
+        {
+            get => dataMember;
+            set { dataMember = value ?? ""; Bind(); }
+        }
+
+        public void SetDataBinding(object dataSource, string dataMember)
+        {
+            this.dataSource = dataSource; this.dataMember = dataMember ?? ""; Bind();
+        }
+
+        private void Bind()
+        {
+            if (list is IBindingList old) old.ListChanged -= List_ListChanged;
+            list = BindingRows.GetList(dataSource, dataMember);
+            props = list == null ? null : ListBindingHelper.GetListItemProperties(list);
+            if (list is IBindingList bl) bl.ListChanged += List_ListChanged;
+            if (list != null && rootTable.Columns.Count == 0) RetrieveStructure();
+            else Refetch();
+        }
+
+        private void List_ListChanged(object sender, ListChangedEventArgs e)
+        {
+            if (e.ListChangedType == ListChangedType.ItemChanged) { view.Invalidate(); return; }
+            if (e.ListChangedType == ListChangedType.PropertyDescriptorAdded || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted
+                || e.ListChangedType == ListChangedType.PropertyDescriptorChanged)
+                props = ListBindingHelper.GetListItemProperties(list);
+            Refetch();
+        }
+
+        internal PropertyDescriptor FindProperty(string name) => props?.Find(name, true);
+
+        /// <summary>Makes one column for each field of the bound list, named and captioned as the field.</summary>
+        public void RetrieveStructure()
+        {
+            suspend++;
+            try
+            {
+                rootTable.Columns.Clear();
+                rootTable.SortKeys.Clear();
+                rootTable.Groups.Clear();
+                var table = (list as DataView)?.Table;
+                if (table != null && rootTable.Key.Length == 0) { rootTable.Key = table.TableName; rootTable.Caption = table.TableName; }
+                if (props != null)
+                    foreach (PropertyDescriptor p in props)
+                    {
+                        if (typeof(IList).IsAssignableFrom(p.PropertyType) && !(p.PropertyType == typeof(byte[]))) continue;
+                        var col = new GridEXColumn(p.Name) { Caption = table?.Columns[p.Name]?.Caption ?? p.DisplayName };
+                        if (p.PropertyType == typeof(bool)) { col.ColumnType = ColumnType.CheckBox; col.EditType = EditType.CheckBox; }
+                        rootTable.Columns.Add(col);
+                    }
+            }
+            finally { suspend--; }
+            RebuildColumns();
+            Refetch();
+        }
+
+        /// <summary>Removes the columns, sort keys and groups of the root table.</summary>
+        public void ClearStructure()
+        {
+            suspend++;
+            try { rootTable.Columns.Clear(); rootTable.SortKeys.Clear(); rootTable.Groups.Clear(); rootTable.FormatConditions.Clear(); }
+            finally { suspend--; }
+            RebuildColumns();
+            Refetch();
+        }
+
+        /// <summary>Unbinds the grid and clears its structure.</summary>
+        public void Reset()
+        {
+            if (list is IBindingList old) old.ListChanged -= List_ListChanged;
+            dataSource = null; dataMember = ""; list = null; props = null;
+            ClearStructure();
+        }
+
+        /// <summary>Reads the bound rows again and filters, sorts and groups them.</summary>
+        public void Refetch()
+        {
+            if (suspend > 0 || rootTable == null) return;
+            int oldCount = rows.Count, oldCurrent = current;
+            rows = BuildRows();
+            syncing = true;
+            try
+            {
+                view.RowCount = 0;
+                view.RowCount = rows.Count;
+            }
+            finally { syncing = false; }
+            current = rows.Count == 0 ? -1 : Math.Max(0, Math.Min(current, rows.Count - 1));
+            selected.Clear();
+            if (current >= 0) selected.Add(current);
+            PushSelection();
+            foreach (var r in rows) OnLoadingRow(new RowLoadEventArgs(r));
+            if (rows.Count != oldCount) RowCountChanged?.Invoke(this, EventArgs.Empty);
+            if (current != oldCurrent || rows.Count != oldCount) OnSelectionChanged(EventArgs.Empty);
+        }
+
+        private List<GridEXRow> BuildRows()
+        {
+            var result = new List<GridEXRow>();
+            if (list == null) return result;
+            var records = new List<GridEXRow>();
+            foreach (var item in list) records.Add(new GridEXRow(this, RowType.Record, item));
+            var filter = rootTable.FilterCondition;
+            if (filter != null) records = records.Where(filter.Evaluate).ToList();
+            var keys = rootTable.Groups.Where(g => g.Column != null).Select(g => (g.Column, g.SortOrder))
+                .Concat(rootTable.SortKeys.Where(k => k.Column != null).Select(k => (k.Column, k.SortOrder))).ToList();
+            if (keys.Count > 0)
+            {
+                var order = records.Select((r, i) => (r, i)).ToList();
+                order.Sort((a, b) =>
+                {
+                    foreach (var (col, so) in keys)
+                    {
+                        int c = GridEXFilterCondition.Compare(a.r.GetValue(col), b.r.GetValue(col));
+                        if (c != 0) return so == SortOrder.Descending ? -c : c;
+                    }
+                    return a.i.CompareTo(b.i);
+                });
+                records = order.Select(x => x.r).ToList();
+            }
+            var groups = rootTable.Groups.Where(g => g.Column != null).ToList();
+            object[] last = null;
+            foreach (var r in records)
+            {
+                if (groups.Count > 0)
+                {
+                    var vals = groups.Select(g => r.GetValue(g.Column)).ToArray();
+                    int from = last == null ? 0 : -1;
+                    if (last != null) for (int i = 0; i < groups.Count; i++) if (GridEXFilterCondition.Compare(vals[i], last[i]) != 0) { from = i; break; }
+                    if (from >= 0)
+                        for (int level = from; level < groups.Count; level++)
+                        {
+                            var g = groups[level];
+                            result.Add(new GridEXRow(this, RowType.GroupHeader, null)
+                            {
+                                Group = g, GroupValue = vals[level],
+                                GroupCaption = (g.GroupPrefix ?? g.Column.Caption + ": ") + g.Column.FormatValue(vals[level])
+                            });
+                        }
+                    last = vals;
+                }
+                result.Add(r);
+            }
+            if (AllowAddNew == InheritableBoolean.True) result.Add(new GridEXRow(this, RowType.NewRecord, null));
+            for (int i = 0; i < result.Count; i++) result[i].Position = i;
+            return result;
+        }
+
+        /// <summary>Shows the visible columns of the root table, in Position order.</summary>
+        internal void RebuildColumns()
+        {
+            if (suspend > 0 || rootTable == null) return;
+            syncing = true;
+            try
+            {
+                view.Columns.Clear();
+                foreach (var c in rootTable.Columns.Where(c => c.Visible).OrderBy(c => c.Position).ThenBy(c => c.Index))
+                {
+                    DataGridViewColumn dc;
+                    if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
+                    else if (c.ColumnType == ColumnType.Image) dc = new DataGridViewImageColumn { ValuesAreIcons = false };
+                    else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
+                    else if (c.ButtonStyle == ButtonStyle.ButtonCell) dc = new DataGridViewButtonColumn { Text = c.ButtonText, UseColumnTextForButtonValue = c.ButtonText.Length > 0 };
+                    else if (c.HasValueList && (c.EditType == EditType.DropDownList || c.EditType == EditType.Combo))
+                    {
+                        var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
+                        foreach (var i in c.ValueList) if (!cb.Items.Contains(i.Text)) cb.Items.Add(i.Text);
+                        dc = cb;
+                    }
+                    else dc = new DataGridViewTextBoxColumn();
+                    dc.Name = c.Key; dc.HeaderText = c.Caption; dc.Width = Math.Max(c.Width, 5); dc.Tag = c;
+                    dc.SortMode = DataGridViewColumnSortMode.Programmatic;
+                    dc.ReadOnly = c.EditType == EditType.NoEdit;
+                    var so = c.SortOrder;
+                    dc.HeaderCell.SortGlyphDirection = so == SortOrder.Ascending ? System.Windows.Forms.SortOrder.Ascending
+                        : so == SortOrder.Descending ? System.Windows.Forms.SortOrder.Descending : System.Windows.Forms.SortOrder.None;
+                    view.Columns.Add(dc);
+                }
+                view.ColumnHeadersVisible = ColumnHeaders != InheritableBoolean.False;
+                view.ReadOnly = AllowEdit == InheritableBoolean.False;
+            }
+            finally { syncing = false; }
+            view.Invalidate();
+        }
+        #endregion
+
+        #region Rows, current row and selection
+        public int RowCount => rows.Count;
+        public int RecordCount => rows.Count(r => r.RowType == RowType.Record);
+        public GridEXRow GetRow() => current >= 0 && current < rows.Count ? rows[current] : null;
+        public GridEXRow GetRow(int position) => rows[position];
+        public GridEXRow[] GetRows() => rows.ToArray();
+        public GridEXRow CurrentRow => GetRow();
+        public GridEXSelectedItemCollection SelectedItems { get; }
+
+        /// <summary>Position of the current row; setting it makes that row current and selected.</summary>
+        public int Row
+        {
+            get => current;
+            set
+            {
+                if (value < 0 || value >= rows.Count) return;
+                current = value;
+                selected.Clear(); selected.Add(value);
+                PushSelection();
+                CurrentCellChanged?.Invoke(this, EventArgs.Empty);
+                OnSelectionChanged(EventArgs.Empty);
+            }
+        }
+
+        public GridEXColumn CurrentColumn
+        {
+            get => view.CurrentCell?.OwningColumn?.Tag as GridEXColumn;
+            set { if (value != null && view.Columns.Contains(value.Key) && current >= 0) MoveView(current, view.Columns[value.Key].Index); }
+        }
+
+        /// <summary>Position of the current column.</summary>
+        public int Col
+        {
+            get => CurrentColumn?.Position ?? -1;
+            set { var c = rootTable.Columns.GetColumnInPosition(value); if (c != null) CurrentColumn = c; }
+        }
+
+        public GridEXTable[] Tables => new[] { rootTable };
+
+        /// <summary>The column under a point of the grid, or null.</summary>
+        public GridEXColumn ColumnFromPoint(int x, int y) => ColumnAt(view.HitTest(x, y).ColumnIndex);
+        public GridEXColumn ColumnFromPoint() { var p = PointToClient(Cursor.Position); return ColumnFromPoint(p.X, p.Y); }
+
+        internal IEnumerable<int> SelectedPositions() => selected.Where(p => p < rows.Count).ToList();
+        internal bool IsSelected(int position) => selected.Contains(position);
+
+        internal void SelectRow(int position, bool on)
+        {
+            if (position < 0 || position >= rows.Count) return;
+            if (on)
+            {
+                if (SelectionMode != SelectionMode.MultipleSelection) selected.Clear();
+                selected.Add(position);
+                if (current < 0 || !selected.Contains(current)) current = position;
+            }
+            else selected.Remove(position);
+            PushSelection();
+            OnSelectionChanged(EventArgs.Empty);
+        }
+
+        internal void ClearSelection()
+        {
+            selected.Clear();
+            PushSelection();
+            OnSelectionChanged(EventArgs.Empty);
+        }
+
+        private void MoveView(int rowIndex, int columnIndex)
+        {
+            syncing = true;
+            try { view.CurrentCell = view[columnIndex, rowIndex]; }
+            catch (InvalidOperationException) { }
+            finally { syncing = false; }
+        }
+
+        /// <summary>Shows the model's current and selected rows in the view.</summary>
+        private void PushSelection()
+        {
+            if (view.RowCount != rows.Count) return;
+            syncing = true;
+            try
+            {
+                view.MultiSelect = SelectionMode == SelectionMode.MultipleSelection;
+                if (current >= 0 && view.Columns.Count > 0 && view.CurrentCell?.RowIndex != current)
+                {
+                    int ci = view.CurrentCell?.ColumnIndex ?? view.Columns.Cast<DataGridViewColumn>().First(c => c.Visible).Index;
+                    try { view.CurrentCell = view[ci, current]; } catch (InvalidOperationException) { }
+                }
+                view.ClearSelection();
+                foreach (int p in selected) if (p < view.RowCount) view.Rows[p].Selected = true;
+            }
+            finally { syncing = false; }
+        }
+
+        private void View_SelectionChanged(object sender, EventArgs e)
+        {
+            if (syncing || view.RowCount != rows.Count) return;
+            var now = new SortedSet<int>(view.SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index));
+            int cur = view.CurrentCell?.RowIndex ?? -1;
+            // The view passes through states with no current cell or no selected row while it is shown or moves; those are skipped.
+            if ((cur < 0 && rows.Count > 0) || (now.Count == 0 && cur >= 0)) return;
+            bool moved = cur != current;
+            if (!moved && now.SetEquals(selected)) return;
+            selected.Clear(); selected.UnionWith(now);
+            current = cur;
+            if (moved) CurrentCellChanged?.Invoke(this, EventArgs.Empty);
+            OnSelectionChanged(EventArgs.Empty);
+        }
+
+        private string typed = "";
+        private DateTime typedAt;
+        private void IncrementalSearch(char c)
+        {
+            if (IncrementalSearchMode == IncrementalSearchMode.None || SearchColumn == null || char.IsControl(c) || view.IsCurrentCellInEditMode) return;
+            typed = IncrementalSearchMode == IncrementalSearchMode.FirstCharacter || (DateTime.Now - typedAt).TotalSeconds > 1 ? c.ToString() : typed + c;
+            typedAt = DateTime.Now;
+            var row = rows.FirstOrDefault(r => r.RowType == RowType.Record && r.Cells[SearchColumn].Text.StartsWith(typed, StringComparison.CurrentCultureIgnoreCase));
+            if (row != null) Row = row.Position;
+        }
+
+        public void EnsureVisible(int position)
+        {
+            if (position < 0 || position >= view.RowCount) return;
+            try { if (!view.Rows[position].Displayed) view.FirstDisplayedScrollingRowIndex = position; } catch (InvalidOperationException) { }
+        }
+        public void EnsureVisible() => EnsureVisible(current);
+
+        public void MoveFirst() => Row = 0;
+        public void MoveLast() => Row = rows.Count - 1;
+        public void MoveNext() => Row = current + 1;
+        public void MovePrevious() => Row = current - 1;
+        public void MoveTo(GridEXRow row) => Row = row.Position;
+        #endregion
+
+        #region Editing
+        /// <summary>Set when a cell value is written through the grid; the caller clears it.</summary>
+        public bool DataChanged { get; set; }
+
+        private GridEXColumn ColumnAt(int index) => index >= 0 && index < view.Columns.Count ? view.Columns[index].Tag as GridEXColumn : null;
+
+        private void View_CellValueNeeded(object sender, DataGridViewCellValueEventArgs e)
+        {
+            if (e.RowIndex >= rows.Count) return;
+            var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
+            if (col == null) return;
+            if (row.RowType == RowType.GroupHeader) { e.Value = e.ColumnIndex == 0 ? row.GroupCaption : null; return; }
+            var cell = row.Cells[col];
+            if (col.ColumnType == ColumnType.Image) { e.Value = cell.Image ?? cell.Value as Image; return; }
+            var value = cell.Value;
+            if (view.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn)
+                e.Value = value is bool b ? b : !(value == null || value is DBNull) && Convert.ToBoolean(value);
+            else if (view.Columns[e.ColumnIndex] is DataGridViewButtonColumn && col.ButtonText.Length > 0) e.Value = col.ButtonText;
+            else e.Value = col.FormatValue(value);
+        }
+
+        private void View_CellValuePushed(object sender, DataGridViewCellValueEventArgs e)
+        {
+            var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
+            if (col == null || row.RowType == RowType.GroupHeader) return;
+            object value = e.Value;
+            if (col.HasValueList && value is string text)
+            {
+                var item = col.ValueList.FirstOrDefault(i => i.Text == text);
+                if (item != null) value = item.Value;
+            }
+            if (value is string s && !(view.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn))
+            {
+                var pe = new ParseEditValueEventArgs(col, s);
+                ParseEditValue?.Invoke(this, pe);
+                if (pe.ParseException != null) { view.InvalidateCell(e.ColumnIndex, e.RowIndex); return; }
+                value = pe.ConvertedValue;
+            }
+            if (!UpdateCell(row, col, value)) view.InvalidateCell(e.ColumnIndex, e.RowIndex);
+            else if (row.RowType == RowType.Record) RecordUpdated?.Invoke(this, EventArgs.Empty);
+        }
+
+        /// <summary>Writes a value into a cell as an edit does: UpdatingCell may change or cancel it, then CellUpdated and CellValueChanged.</summary>
+        internal bool UpdateCell(GridEXRow row, GridEXColumn col, object value)
+        {
+            var initial = row.GetValue(col);
+            var args = new UpdatingCellEventArgs(col, initial, value);
+            UpdatingCell?.Invoke(this, args);
+            if (args.Cancel) return false;
+            try { row.SetValue(col, args.Value); }
+            catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is ArgumentException || ex is OverflowException) { return false; }
+            DataChanged = true;
+            row.Cells[col].DataChanged = true;
+            CellUpdated?.Invoke(this, new ColumnActionEventArgs(col));
+            CellValueChanged?.Invoke(this, new ColumnActionEventArgs(col));
+            return true;
+        }
+
+        private void View_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
+        {
+            var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
+            if (col == null || row.RowType == RowType.GroupHeader || AllowEdit == InheritableBoolean.False) { e.Cancel = true; return; }
+            var args = new EditingCellEventArgs(col, row.GetValue(col));
+            EditingCell?.Invoke(this, args);
+            e.Cancel = args.Cancel;
+        }
+
+        private void View_CellContentClick(object sender, DataGridViewCellEventArgs e)
+        {
+            var col = ColumnAt(e.ColumnIndex);
+            if (col == null || e.RowIndex < 0 || rows[e.RowIndex].RowType == RowType.GroupHeader) return;
+            if (current != e.RowIndex) Row = e.RowIndex;
+            if (view.Columns[e.ColumnIndex] is DataGridViewButtonColumn) ColumnButtonClick?.Invoke(this, new ColumnActionEventArgs(col));
+            else if (view.Columns[e.ColumnIndex] is DataGridViewLinkColumn) LinkClicked?.Invoke(this, new ColumnActionEventArgs(col));
+        }
+
+        /// <summary>Raises ColumnButtonClick for the given column on the current row, as a click on its button does.</summary>
+        internal void ClickColumnButton(GridEXColumn col) => ColumnButtonClick?.Invoke(this, new ColumnActionEventArgs(col));
+
+        /// <summary>Drops the edit under way and the values typed into the new-record row.</summary>
+        public void CancelCurrentEdit()
+        {
+            if (view.IsCurrentCellInEditMode) view.CancelEdit();
+            var row = rows.FirstOrDefault(r => r.pending != null);
+            (GetRow()?.DataRow as IEditableObject)?.CancelEdit();
+            if (row != null) { row.pending = null; RowEditCanceled?.Invoke(this, new RowActionEventArgs(row)); }
+            view.Invalidate();
+        }
+
+        /// <summary>Puts the current cell in edit mode with all its text selected.</summary>
+        public void SelectCurrentCellText()
+        {
+            if (view.CurrentCell == null) return;
+            if (!view.IsCurrentCellInEditMode) view.BeginEdit(true);
+            (view.EditingControl as TextBox)?.SelectAll();
+        }
+
+        /// <summary>Ends the edit under way and writes the new-record row to the bound list.</summary>
+        public bool UpdateData()
+        {
+            if (view.IsCurrentCellInEditMode) view.EndEdit();
+            if (rows.Any(r => r.pending != null)) CommitNewRecord();
+            (GetRow()?.DataRow as IEditableObject)?.EndEdit();
+            return true;
+        }
+
+        private void CommitNewRecord()
+        {
+            var row = rows.FirstOrDefault(r => r.pending != null);
+            if (row == null || !(list is IBindingList bl)) return;
+            var cancel = new CancelEventArgs();
+            AddingRecord?.Invoke(this, cancel);
+            if (cancel.Cancel) { row.pending = null; RowEditCanceled?.Invoke(this, new RowActionEventArgs(row)); view.Invalidate(); return; }
+            var values = row.pending; row.pending = null;
+            var item = bl.AddNew();
+            var added = new GridEXRow(this, RowType.Record, item);
+            foreach (var kv in values) { var c = rootTable.Columns[kv.Key]; if (c != null) added.SetValue(c, kv.Value); }
+            (item as IEditableObject)?.EndEdit();
+            DataChanged = true;
+            Refetch();
+            RecordAdded?.Invoke(this, EventArgs.Empty);
+        }
+
+        /// <summary>Deletes the selected record rows from the bound list; DeletingRecord may keep a row.</summary>
+        public void Delete()
+        {
+            foreach (var p in SelectedPositions().OrderByDescending(p => p).ToList()) DeleteRow(rows[p], false);
+            Refetch();
+            RecordsDeleted?.Invoke(this, EventArgs.Empty);
+        }
+
+        internal void DeleteRow(GridEXRow row) { DeleteRow(row, true); }
+        private void DeleteRow(GridEXRow row, bool refetch)
+        {
+            if (row.RowType != RowType.Record) return;
+            var args = new RowActionCancelEventArgs(row);
+            DeletingRecord?.Invoke(this, args);
+            if (args.Cancel) return;
+            if (row.DataRow is DataRowView drv) drv.Delete(); else list.Remove(row.DataRow);
+            DataChanged = true;
+            if (refetch) { Refetch(); RecordsDeleted?.Invoke(this, EventArgs.Empty); }
+        }
+        #endregion
+
+        #region Display
+        private void View_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
+        {
+            if (e.RowIndex < 0 || e.RowIndex >= rows.Count) return;
+            var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
+            if (row.RowType == RowType.GroupHeader)
+            {
+                e.CellStyle.Font = new Font(Font, FontStyle.Bold);
+                e.CellStyle.BackColor = SystemColors.Control;
+                return;
+            }
+            if (col == null) return;
+            if (col.TextAlignment == TextAlignment.Far) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
+            else if (col.TextAlignment == TextAlignment.Center) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
+            rootTable.RowFormatStyle?.ApplyTo(e.CellStyle, Font);
+            col.CellStyle?.ApplyTo(e.CellStyle, Font);
+            if (row.RowType == RowType.Record)
+                foreach (var fc in rootTable.FormatConditions)
+                    if (fc.Enabled && (fc.TargetColumn == null || fc.TargetColumn == col) && fc.Evaluate(row))
+                        fc.FormatStyle.ApplyTo(e.CellStyle, Font);
+            row.RowStyle?.ApplyTo(e.CellStyle, Font);
+            row.Cells[col].FormatStyle?.ApplyTo(e.CellStyle, Font);
+        }
+
+        private void View_ColumnHeaderMouseClick(object sender, DataGridViewCellMouseEventArgs e)
+        {
+            var col = ColumnAt(e.ColumnIndex);
+            if (col == null) return;
+            ColumnHeaderClick?.Invoke(this, new ColumnActionEventArgs(col));
+            if (AllowSort == InheritableBoolean.False || col.AllowSort == InheritableBoolean.False) return;
+            var order = col.SortOrder == SortOrder.Ascending ? SortOrder.Descending : SortOrder.Ascending;
+            suspend++;
+            rootTable.SortKeys.Clear();
+            suspend--;
+            rootTable.SortKeys.Add(col, order);
+            RebuildColumns();
+        }
+
+        /// <summary>Widens each visible column to fit its header and cells.</summary>
+        public void AutoSizeColumns()
+        {
+            foreach (DataGridViewColumn dc in view.Columns)
+            {
+                int w = dc.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, true);
+                if (dc.Tag is GridEXColumn c) c.Width = w;
+            }
+        }
+
+        public void AutoSizeColumns(GridEXTable table) => AutoSizeColumns();
+
+        public GridArea HitTest() => HitTest(PointToClient(Cursor.Position));
+        public GridArea HitTest(int x, int y) => HitTest(new Point(x, y));
+        private GridArea HitTest(Point p)
+        {
+            var h = view.HitTest(p.X, p.Y);
+            switch (h.Type)
+            {
+                case DataGridViewHitTestType.Cell: return GridArea.Cell;
+                case DataGridViewHitTestType.ColumnHeader: return GridArea.ColumnHeader;
+                case DataGridViewHitTestType.RowHeader: return GridArea.RowHeader;
+                default: return GridArea.Boundary;
+            }
+        }
+        /// <summary>Position of the row at a point of the grid, or -1.</summary>
+        public int RowPositionFromPoint(int x, int y) => view.HitTest(x, y).RowIndex;
+        public int RowPositionFromPoint() { var p = PointToClient(Cursor.Position); return view.HitTest(p.X, p.Y).RowIndex; }
+        #endregion
+
+        #region Grid-wide settings that act
+        private InheritableBoolean allowEdit = InheritableBoolean.Default;
+        public InheritableBoolean AllowEdit { get => allowEdit; set { allowEdit = value; view.ReadOnly = value == InheritableBoolean.False; } }
+        private InheritableBoolean allowAddNew = InheritableBoolean.Default;
+        public InheritableBoolean AllowAddNew { get => allowAddNew; set { allowAddNew = value; Refetch(); } }
+        public InheritableBoolean AllowDelete { get; set; }
+        public InheritableBoolean AllowSort { get; set; } = InheritableBoolean.Default;
+        private InheritableBoolean columnHeaders = InheritableBoolean.Default;
+        public InheritableBoolean ColumnHeaders { get => columnHeaders; set { columnHeaders = value; view.ColumnHeadersVisible = value != InheritableBoolean.False; } }
+        private SelectionMode selectionMode;
+        public SelectionMode SelectionMode { get => selectionMode; set { selectionMode = value; view.MultiSelect = value == SelectionMode.MultipleSelection; } }
+        private GridLines gridLines;
+        public GridLines GridLines
+        {
+            get => gridLines;
+            set
+            {
+                gridLines = value;
+                view.CellBorderStyle = value == GridLines.None ? DataGridViewCellBorderStyle.None
+                    : value == GridLines.Horizontal ? DataGridViewCellBorderStyle.SingleHorizontal
+                    : value == GridLines.Vertical ? DataGridViewCellBorderStyle.SingleVertical : DataGridViewCellBorderStyle.Single;
+            }
+        }
+        private bool columnAutoResize;
+        public bool ColumnAutoResize
+        {
+            get => columnAutoResize;
+            set { columnAutoResize = value; view.AutoSizeColumnsMode = value ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None; }
+        }
+        private ScrollBars scrollBars = ScrollBars.Automatic;
+        public ScrollBars ScrollBars
+        {
+            get => scrollBars;
+            set
+            {
+                scrollBars = value;
+                view.ScrollBars = value == ScrollBars.None ? System.Windows.Forms.ScrollBars.None : value == ScrollBars.Vertical ? System.Windows.Forms.ScrollBars.Vertical
+                    : value == ScrollBars.Horizontal ? System.Windows.Forms.ScrollBars.Horizontal : System.Windows.Forms.ScrollBars.Both;
+            }
+        }
+        /// <summary>Typing in the grid moves to the first row whose SearchColumn text begins with what was typed.</summary>
+        public IncrementalSearchMode IncrementalSearchMode { get; set; }
+        public GridEXColumn SearchColumn { get; set; }
+        public bool AutomaticSort { get => AllowSort != InheritableBoolean.False; set => AllowSort = value ? InheritableBoolean.True : InheritableBoolean.False; }
+        public EditMode EditMode { get; set; }
+        public HideSelection HideSelection { get; set; }
+        public bool GroupByBoxVisible { get; set; }
+        public new BorderStyle BorderStyle { get; set; }
+        public VisualStyle VisualStyle { get; set; }
+        public ControlStyle ControlStyle { get; } = new ControlStyle();
+        public ControlStyle EditorsControlStyle { get; } = new ControlStyle();
+        public InheritableBoolean ColumnSetHeaders { get; set; }
+        public bool AllowRemoveColumns { get; set; }
+        public bool AllowColumnDrag { get; set; }
+        public bool AutoEdit { get; set; }
+        public bool DelayEditionOnClick { get; set; }
+        public bool EmptyRows { get; set; }
+        public int FrozenColumns { get; set; }
+        public string CardCaptionPrefix { get; set; } = "";
+        public FocusStyle FocusStyle { get; set; }
+        public GroupRowVisualStyle GroupRowVisualStyle { get; set; }
+        public NewRowPosition NewRowPosition { get; set; }
+        public ImageList ExternalImageList { get; set; }
+        public GridEXLayoutCollection Layouts { get; }
+        public GridEXDropDownCollection DropDowns { get; }
+        #endregion
+    }
+}

@@ -1,0 +1,199 @@
+// Stand-in for the Janus GridEX rows and cells (Janus.Windows.GridEX: GridEXRow, GridEXCell, GridEXCellCollection,
+// GridEXSelectedItem and its collection): a row wraps one item of the bound list (or a group header).
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+
+namespace Janus.Windows.GridEX
+{
+    public class GridEXRow
+    {
+        internal readonly GridEX grid;
+        internal Dictionary<string, object> pending; // values typed into the new-record row
+        internal GridEXRow(GridEX grid, RowType type, object dataRow)
+        {
+            this.grid = grid; RowType = type; DataRow = dataRow; Cells = new GridEXCellCollection(this);
+        }
+        public GridEX GridEX => grid;
+        public RowType RowType { get; }
+        /// <summary>The bound item (a DataRowView for a DataTable).</summary>
+        public object DataRow { get; internal set; }
+        public int Position { get; internal set; }
+        public int RowIndex => Position;
+        public GridEXCellCollection Cells { get; }
+        public GridEXTable Table => grid.RootTable;
+        public object GroupValue { get; internal set; }
+        public string GroupCaption { get; internal set; } = "";
+        public GridEXGroup Group { get; internal set; }
+        public GridEXFormatStyle RowStyle { get; set; }
+        public bool Selected
+        {
+            get => grid.IsSelected(Position);
+            set => grid.SelectRow(Position, value);
+        }
+        public bool IsChecked { get => Selected; set => Selected = value; }
+        public bool BeginEdit() { (DataRow as IEditableObject)?.BeginEdit(); return true; }
+        public void EndEdit() { (DataRow as IEditableObject)?.EndEdit(); }
+        public void CancelEdit() { (DataRow as IEditableObject)?.CancelEdit(); }
+        public void Delete() => grid.DeleteRow(this);
+
+        internal object GetValue(GridEXColumn column)
+        {
+            if (RowType == RowType.NewRecord) return pending != null && pending.TryGetValue(column.Key, out var v) ? v : null;
+            if (DataRow == null || !column.Bound) return null;
+            var prop = grid.FindProperty(column.DataMember.Length > 0 ? column.DataMember : column.Key);
+            return prop?.GetValue(DataRow);
+        }
+
+        internal void SetValue(GridEXColumn column, object value)
+        {
+            if (RowType == RowType.NewRecord) { (pending ?? (pending = new Dictionary<string, object>()))[column.Key] = value; return; }
+            var prop = grid.FindProperty(column.DataMember.Length > 0 ? column.DataMember : column.Key);
+            if (prop == null || DataRow == null) return;
+            object v = value;
+            if (v == null) v = DBNull.Value;
+            else if (v is string s && s.Length == 0 && prop.PropertyType != typeof(string)) v = column.EmptyStringValue ?? DBNull.Value;
+            else if (!(v is DBNull) && !prop.PropertyType.IsInstanceOfType(v))
+            {
+                var t = Nullable.GetUnderlyingType(prop.PropertyType) ?? prop.PropertyType;
+                if (t != typeof(object)) v = Convert.ChangeType(v, t);
+            }
+            prop.SetValue(DataRow, v);
+            grid.Invalidate(true);
+        }
+    }
+
+    public class GridEXCell
+    {
+        internal GridEXCell(GridEXRow row, GridEXColumn column) { Row = row; Column = column; }
+        public GridEXRow Row { get; }
+        public GridEXColumn Column { get; }
+        public object Value { get => Row.GetValue(Column); set => Row.SetValue(Column, value); }
+        /// <summary>The value as the grid shows it (value list text, format string).</summary>
+        public string Text => Column.FormatValue(Value);
+        public Image Image { get; set; }
+        public GridEXFormatStyle FormatStyle { get; set; }
+        public string ToolTipText { get; set; } = "";
+        public bool DataChanged { get; internal set; }
+    }
+
+    public class GridEXCellCollection : IEnumerable<GridEXCell>
+    {
+        private readonly GridEXRow row;
+        private readonly Dictionary<GridEXColumn, GridEXCell> cells = new Dictionary<GridEXColumn, GridEXCell>();
+        internal GridEXCellCollection(GridEXRow row) { this.row = row; }
+        public int Count => row.grid.RootTable.Columns.Count;
+        public GridEXCell this[GridEXColumn column]
+        {
+            get
+            {
+                if (column == null) throw new ArgumentNullException(nameof(column));
+                if (!cells.TryGetValue(column, out var c)) cells[column] = c = new GridEXCell(row, column);
+                return c;
+            }
+        }
+        public GridEXCell this[string key]
+        {
+            get
+            {
+                var col = row.grid.RootTable.Columns[key];
+                if (col == null) throw new ArgumentException("No column '" + key + "' in the grid.", nameof(key));
+                return this[col];
+            }
+        }
+        public GridEXCell this[int index] => this[row.grid.RootTable.Columns[index]];
+        public IEnumerator<GridEXCell> GetEnumerator() { foreach (var c in row.grid.RootTable.Columns) yield return this[c]; }
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+    }
+
+    public class GridEXSelectedItem
+    {
+        private readonly GridEX grid;
+        internal GridEXSelectedItem(GridEX grid, int position) { this.grid = grid; Position = position; }
+        public int Position { get; }
+        public int RowIndex => Position;
+        public RowType RowType => GetRow()?.RowType ?? RowType.Record;
+        public GridEXTable Table => grid.RootTable;
+        public GridEXRow GetRow() => grid.GetRow(Position);
+    }
+
+    public class GridEXSelectedItemCollection : IEnumerable<GridEXSelectedItem>
+    {
+        private readonly GridEX grid;
+        internal GridEXSelectedItemCollection(GridEX grid) { this.grid = grid; }
+        private List<GridEXSelectedItem> Items()
+        {
+            var l = new List<GridEXSelectedItem>();
+            foreach (int p in grid.SelectedPositions()) l.Add(new GridEXSelectedItem(grid, p));
+            return l;
+        }
+        public int Count => Items().Count;
+        public GridEXSelectedItem this[int index] => Items()[index];
+        public void Clear() => grid.ClearSelection();
+        public void Add(int position) => grid.SelectRow(position, true);
+        public void Add(GridEXRow row) => grid.SelectRow(row.Position, true);
+        public IEnumerator<GridEXSelectedItem> GetEnumerator() => Items().GetEnumerator();
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+    }
+
+    public class ColumnActionEventArgs : EventArgs
+    {
+        public ColumnActionEventArgs(GridEXColumn column) { Column = column; }
+        public GridEXColumn Column { get; }
+    }
+    public class EditingCellEventArgs : CancelEventArgs
+    {
+        public EditingCellEventArgs(GridEXColumn column, object value) { Column = column; Value = value; }
+        public GridEXColumn Column { get; }
+        public object Value { get; set; }
+    }
+    public class UpdatingCellEventArgs : CancelEventArgs
+    {
+        public UpdatingCellEventArgs(GridEXColumn column, object initialValue, object value) { Column = column; InitialValue = initialValue; Value = value; }
+        public GridEXColumn Column { get; }
+        public object InitialValue { get; }
+        public object Value { get; set; }
+    }
+    /// <summary>Typed text about to be stored: ConvertedValue is the text read as the column's Type, ParseException why it could not be.</summary>
+    public class ParseEditValueEventArgs : EventArgs
+    {
+        public ParseEditValueEventArgs(GridEXColumn column, string value)
+        {
+            Column = column; Value = value;
+            var t = Nullable.GetUnderlyingType(column.Type) ?? column.Type;
+            if (value.Trim().Length == 0) { ConvertedValue = ""; return; }
+            if (value.Trim().Length > 0 && column.InputMask.Length > 0 && !double.TryParse(value, out _) && string.Equals(column.InputMask, "Number", StringComparison.OrdinalIgnoreCase))
+            { ParseException = new FormatException("'" + value + "' is not a number."); return; }
+            try { ConvertedValue = t == typeof(object) || t == typeof(string) ? value : Convert.ChangeType(value, t); }
+            catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException) { ParseException = ex; }
+        }
+        public GridEXColumn Column { get; }
+        public string Value { get; }
+        public object ConvertedValue { get; set; }
+        public Exception ParseException { get; set; }
+    }
+    public class RowLoadEventArgs : EventArgs
+    {
+        public RowLoadEventArgs(GridEXRow row) { Row = row; }
+        public GridEXRow Row { get; }
+    }
+    public class RowActionEventArgs : EventArgs
+    {
+        public RowActionEventArgs(GridEXRow row) { Row = row; }
+        public GridEXRow Row { get; }
+    }
+    public class RowActionCancelEventArgs : CancelEventArgs
+    {
+        public RowActionCancelEventArgs(GridEXRow row) { Row = row; }
+        public GridEXRow Row { get; }
+    }
+    public delegate void ColumnActionEventHandler(object sender, ColumnActionEventArgs e);
+    public delegate void EditingCellEventHandler(object sender, EditingCellEventArgs e);
+    public delegate void UpdatingCellEventHandler(object sender, UpdatingCellEventArgs e);
+    public delegate void ParseEditValueEventHandler(object sender, ParseEditValueEventArgs e);
+    public delegate void RowLoadEventHandler(object sender, RowLoadEventArgs e);
+    public delegate void RowActionEventHandler(object sender, RowActionEventArgs e);
+    public delegate void RowActionCancelEventHandler(object sender, RowActionCancelEventArgs e);
+}
