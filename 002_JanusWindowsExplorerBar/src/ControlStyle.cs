@@ -9,7 +9,7 @@ namespace Janus.Windows.ExplorerBar
 	[System.ComponentModel.TypeConverter(typeof(System.ComponentModel.ExpandableObjectConverter))]
 	public class ControlStyle : Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport
 	{
-		internal Janus.Windows.ExplorerBar.JNSN RootGroup;
+		internal ExplorerScrollBar RootGroup;
 		private ScrollBarAppearance appearance = ScrollBarAppearance.Light3D;
 		private System.Drawing.Color scrollBarControlColor = System.Drawing.SystemColors.Control;
 		private System.Drawing.Brush controlBrush = null;
@@ -87,7 +87,7 @@ namespace Janus.Windows.ExplorerBar
                 info.AddValue("hoverSelectedBlend", this.hoverSelectedBlend);
 		}
 
-		internal ControlStyle(Janus.Windows.ExplorerBar.JNSN owner)
+		internal ControlStyle(ExplorerScrollBar owner)
 		{
 			RootGroup = owner;
         }
@@ -1011,7 +1011,7 @@ namespace Janus.Windows.ExplorerBar
 		[System.Runtime.CompilerServices.SpecialName]
 		internal bool DrawControlAsDisabled()
 		{
-			if (this.GetUseFlatFocusRectangles() && JNSG.rj())
+			if (this.GetUseFlatFocusRectangles() && VisualRenderer.rj())
 				return true;
 			if (this.appearance == ScrollBarAppearance.Flat || this.appearance == ScrollBarAppearance.FlatBorderless || this.appearance == ScrollBarAppearance.PopUp)
 				return true;

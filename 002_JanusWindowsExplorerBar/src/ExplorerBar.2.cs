@@ -17,27 +17,19 @@ namespace Janus.Windows.ExplorerBar
 	/// <summary>
 	/// Represents an Explorer bar control.
 	/// </summary>
-	public partial class ExplorerBar: System.Windows.Forms.Control, IFormatStyleOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	public partial class ExplorerBar: System.Windows.Forms.Control, IExplorerBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 		#region ExplorerBar Declarations
 
 		#region Private Members
 
         // Private Members.
-        private ExplorerBarLayoutCollection layouts;
 		private ExplorerBarGroupCollection groups;
-		private VisualStyle visualStyle;
-		private ExplorerBarVisualStyleAreas visualStyleAreas;
-		private BorderStyle borderStyle;
 		private HeaderRoundCorners headerRoundedCorners;
 		private bool showFocusRectangle;
 		private bool selectable;
-		private System.Drawing.Color blendColor;
-		private System.Drawing.Color flatBorderColor;
-		private float defaultBlend;
-		private Container components;
-		private ExplorerBarScrollBar scrollBar;
-		private ExplorerBarLicenseProvider.Info licenseInfo;
+		private ExplorerScrollBar scrollBar;
+		private ExplorerBarLicenseProvider.ExplorerBarLicenseInfo licenseInfo;
 		private object licenseLockKey;
 		private bool layoutLoaded;
 		private Rectangle innerBounds;
@@ -46,24 +38,12 @@ namespace Janus.Windows.ExplorerBar
 		private bool itemsMeasured;
 		private bool singleLineForced;
 		private ImageDrawMode backgroundImageDrawMode;
-		private Size imageSize;
-		private ImageList imageList;
 		private ImageList themeImages;
-		private ExplorerBarFormatStyle backgroundFormatStyle;
-		private ExplorerBarFormatStyle groupsFormatStyle;
-		private ExplorerBarFormatStyle specialGroupsFormatStyle;
-		private ExplorerBarFormatStyle itemsFormatStyle;
 		private ExplorerBarFormatStyle selectedItemFormatStyle;
-		private ExplorerBarFormatStyle hoverItemFormatStyle;
-		private ExplorerBarFormatStyle hoverGroupFormatStyle;
-		private ExplorerBarFormatStyle hoverSpecialGroupFormatStyle;
-		private int columns;
 		private int alpha;
 		private AlphaMode alphaMode;
 		private int defaultGroupImageIndex;
 		private int defaultItemImageIndex;
-		private Effect effect;
-		private AlphaMode foreColorAlphaMode;
 		private int groupSeparation;
 		private OwnerDrawnArea ownerDrawnAreas;
 		private int rightMargin;
@@ -75,7 +55,7 @@ namespace Janus.Windows.ExplorerBar
 		private VerticalScrollBar verticalScrollBar;
 		private int columnSeparation;
 		private bool useMnemonic;
-		private XPThemeBuilder themeBuilder;
+		private VisualRenderer themeBuilder;
 		private BackgroundThemeStyle backgroundThemeStyle;
 		private bool enableWindowsThemes;
 
@@ -263,7 +243,7 @@ namespace Janus.Windows.ExplorerBar
 						LicenseManager.LockContext(this.licenseLockKey);
 						// Validate throws LicenseException when no valid license is found, so
 						// construction fails here rather than returning a null licenseInfo.
-						this.licenseInfo = (ExplorerBarLicenseProvider.Info)LicenseManager.Validate(typeof(ExplorerBar), this);
+						this.licenseInfo = (ExplorerBarLicenseProvider.ExplorerBarLicenseInfo)LicenseManager.Validate(typeof(ExplorerBar), this);
 					}
 					finally
 					{
@@ -280,7 +260,7 @@ namespace Janus.Windows.ExplorerBar
 				}
 			}
 			else
-				this.licenseInfo = (ExplorerBarLicenseProvider.Info)LicenseManager.Validate(typeof(ExplorerBar), this);
+				this.licenseInfo = (ExplorerBarLicenseProvider.ExplorerBarLicenseInfo)LicenseManager.Validate(typeof(ExplorerBar), this);
 		}
 
 		private void InitializeMembers()
@@ -312,7 +292,7 @@ namespace Janus.Windows.ExplorerBar
 			this.Selectable = true;
 
 			// Scroll Bar.
-		    this.scrollBar = new ExplorerBarScrollBar(ScrollBarType.Vertical);
+		    this.scrollBar = new ExplorerScrollBar(ScrollBarType.Vertical);
 			// Hidden at first; it is part of the child controls, so it takes space only when
 			// visible.
 			this.scrollBar.Visible = false;
@@ -583,7 +563,7 @@ namespace Janus.Windows.ExplorerBar
             {
 				// Try to load theme.
 				if (this.themeBuilder == null)
-					this.themeBuilder = new XPThemeBuilder(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
+					this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 
 				// Draw.
                 switch (this.backgroundThemeStyle)
@@ -640,7 +620,7 @@ namespace Janus.Windows.ExplorerBar
             if (this.IsThemedArea(ThemedArea.Background) && this.BackgroundThemeStyle != Janus.Windows.ExplorerBar.BackgroundThemeStyle.None)
             {
 				if (this.themeBuilder == null)
-					this.themeBuilder = new XPThemeBuilder(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
+					this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 
 				this.DrawThemeBackground(g,
 					this.BackgroundThemeStyle,

@@ -41,7 +41,7 @@ namespace Janus.Windows.ExplorerBar
                     // The themed gradient brush is built on first use from the first three images
                     // of hk and shared with the border code below, so hk must hold at least three
                     // images.
-                    if (this.iy == null) this.iy = new ThemedGradientBrush(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                    if (this.iy == null) this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
                     // just call the function that would call a different method for each "VisualStyle"
                     DrawBackground(g, this.BackgroundThemeStyle, this.hh, view, ExplorerArea.Background, false, false, this.Enabled, false);
                 }
@@ -100,7 +100,7 @@ namespace Janus.Windows.ExplorerBar
 				}
 				else
 				{
-					if (this.iy == null) this.iy = new ThemedGradientBrush(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+					if (this.iy == null) this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
 					
 					// Office2003, set directly or reached through Default with an Office2003
 					// VisualStyle, gets a single light border. Other styles get the gradient

@@ -47,7 +47,7 @@ namespace Janus.Windows.ExplorerBar
             // images whenever jl is set or the background is themed.
             if (this.jl && this.iy == null)
             {
-                this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
             }
 			ExplorerBarFormatStyle fs;
 			ExplorerBarFormatStyle hfs;
@@ -64,7 +64,7 @@ namespace Janus.Windows.ExplorerBar
 				hfs = fs.Extend(this.ih);
 			}
 			if (this.IsThemedArea(ThemedArea.Background) && this.iy == null)
-				this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+				this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
 			// The group has just been collapsed, so the closing animation plays here. The else
 			// branch plays the opening one.
 			if(!group.Expanded)
@@ -581,10 +581,10 @@ namespace Janus.Windows.ExplorerBar
             switch (themeStyle)
             {
                 case BackgroundThemeStyle.ControlBackground:
-                    ((ImageGradients)this.iy).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
+                    ((VisualRenderer)this.iy).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
                     break;
                 case BackgroundThemeStyle.Items:
-                    ((ImageGradients)this.iy).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
+                    ((VisualRenderer)this.iy).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
                     break;
                 case BackgroundThemeStyle.GroupHeader:
                 case BackgroundThemeStyle.SpecialGroupHeader:
@@ -601,14 +601,14 @@ namespace Janus.Windows.ExplorerBar
 
                     if (themeStyle == BackgroundThemeStyle.SpecialGroupHeader)
                     {
-                        ((ImageGradients)this.iy).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
+                        ((VisualRenderer)this.iy).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
                     }
                     else
-                       ((ImageGradients)this.iy).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
+                       ((VisualRenderer)this.iy).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
                     break;
                 
                 case BackgroundThemeStyle.GroupHeaderInverted:
-                    ((ImageGradients)this.iy).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
+                    ((VisualRenderer)this.iy).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
                     break;
             }
         }
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.ExplorerBar
                             // below needs it.
                             if (this.iy == null)
                             {
-                                this.iy = new ImageGradients(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                                this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
                             }
                             this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), this.iy.GetControlBackgroundBrush(), group.CalcClientRectangle());
                         }

@@ -31,13 +31,12 @@ namespace Janus.Windows.ExplorerBar
 
 		private System.ComponentModel.IContainer components;
 
-		internal JNSN drawHelper;
-		private ExplorerBarLicenseProvider.aa localLicense;
+		internal ExplorerScrollBar drawHelper;
 	    /// <summary>
 	    /// Evaluated on each access, not cached.
 	    /// </summary>
-	    internal ExplorerBarLicenseProvider.ab LicenseInfo { get { return localLicense.a(); } }
-		private VisualStyleAreaData visualStyleAreaData;
+	    internal ExplorerBarLicenseProvider.ExplorerBarLicenseInfo LicenseInfo { get { return licenseInfo; } }
+		private ExplorerBarVisualStyleAreas visualStyleAreaData;
 
 
 		private int columns = 1;
@@ -91,7 +90,7 @@ namespace Janus.Windows.ExplorerBar
 		private VerticalScrollBar verticalScrollBarMode = VerticalScrollBar.Automatic;
 		private int scrollPosition = 0;
         private BackgroundThemeStyle backgroundTheme = BackgroundThemeStyle.ControlBackground;
-		internal JNSG controlHelper;
+		internal VisualRenderer controlHelper;
 		private bool isLeftMouseButtonDown = false;
 		private ExplorerBarLayout currentLayout = null;
 		private bool autoWidth = false;

@@ -20,7 +20,7 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         public const int AlphaEmpty = -1;
 
-        internal FormatStyleOwner owner;
+        internal IExplorerBarOwner owner;
 
         private int alpha = -1;
         private Color backColor;
@@ -152,7 +152,7 @@ namespace Janus.Windows.ExplorerBar
         }
         #endregion
 
-        internal ExplorerBarFormatStyle(FormatStyleOwner owner)
+        internal ExplorerBarFormatStyle(IExplorerBarOwner owner)
         {
             this.owner = owner;
             // Reset runs after owner is assigned. This is because Reset calls ApplyVisualStyle,
@@ -170,7 +170,7 @@ namespace Janus.Windows.ExplorerBar
             this.predefinedStyle = predefinedStyle;
         }
 
-        internal ExplorerBarFormatStyle(FormatStyleOwner owner, PredefinedStyle predefinedStyle)
+        internal ExplorerBarFormatStyle(IExplorerBarOwner owner, PredefinedStyle predefinedStyle)
         {
             this.owner = owner;
             this.predefinedStyle = predefinedStyle;

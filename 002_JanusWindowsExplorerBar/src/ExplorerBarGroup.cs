@@ -843,7 +843,7 @@ namespace Janus.Windows.ExplorerBar
 		/// Gets or sets the index value of the image displayed by the <see cref="ExplorerBarGroup"/> when the mouse moves over it.
 		/// </summary>
 		[DefaultValue(-1)]
-		[TypeConverter(typeof(ImageIndexConverter))]
+		[TypeConverter(typeof(Janus.Windows.ExplorerBar.Design.ImageIndexConverter))]
 		[EditorAttribute(typeof(ImageIndexEditor), typeof(UITypeEditor))]
 		[Description("The index value of the image displayed by the ExplorerBarGroup when the mouse moves over it.")]
 		public int FocusImageIndex
@@ -863,7 +863,7 @@ namespace Janus.Windows.ExplorerBar
 		/// Gets or sets the index value of the image displayed by the <see cref="ExplorerBarGroup"/> when it is disabled.
 		/// </summary>
 		[Description("The index value of the image displayed by the ExplorerBarGroup when it is disabled.")]
-		[TypeConverter(typeof(ImageIndexConverter))]
+		[TypeConverter(typeof(Janus.Windows.ExplorerBar.Design.ImageIndexConverter))]
 		[EditorAttribute(typeof(ImageIndexEditor), typeof(UITypeEditor))]
 		[DefaultValue(-1)]
 		public int DisabledImageIndex
@@ -883,7 +883,7 @@ namespace Janus.Windows.ExplorerBar
 		/// Gets or sets the index value of the image displayed by the <see cref="ExplorerBarGroup"/>.
 		/// </summary>
 			[EditorAttribute(typeof(ImageIndexEditor), typeof(UITypeEditor))]
-		[TypeConverter(typeof(ImageIndexConverter))]
+		[TypeConverter(typeof(Janus.Windows.ExplorerBar.Design.ImageIndexConverter))]
 		[Description("The index value of the image displayed by the ExplorerBarGroup.")]
 		[DefaultValue(-1)]
 		public int ImageIndex

@@ -538,9 +538,9 @@ namespace Janus.Windows.ExplorerBar
 						// Under the Office 2003 themed look the theme background colour is used;
 						// otherwise the system dark control colour.
 						if (this.ExplorerBar != null && this.ExplorerBar.ThemedAreas != ExplorerBarThemedArea.None
-							&& JNSG.IsOffice11(this.ExplorerBar.VisualStyle == VisualStyle.Office2003))
+							&& VisualRenderer.IsOffice11(this.ExplorerBar.VisualStyle == VisualStyle.Office2003))
                         {
-                            JNSG visualStyle = new JNSG(null, null, null);
+                            VisualRenderer visualStyle = new VisualRenderer(null, null, null);
 							toWash = visualStyle.BackgroundColor;
 							// The style object is created only to read one colour and is freed at
 							// once.

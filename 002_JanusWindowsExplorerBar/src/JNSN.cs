@@ -24,7 +24,7 @@ namespace Janus.Windows.ExplorerBar
 
         //===================================================
         private ScrollBarType scrollBarType;
-        private JNSH themeRenderer; //renderer used while painting with visual styles
+        private Janus.Windows.ExplorerBar.Internal.ThemeButtonRenderer themeRenderer; //renderer used while painting with visual styles
         /// <summary>
         /// Per-area paint and hit-test state. It is a struct, so changes must be written back
         /// through areas[index], not through a copy.
@@ -439,9 +439,9 @@ namespace Janus.Windows.ExplorerBar
         {
 			// The renderer is created per paint and released right after. If it cannot be used,
 			// painting falls back to classic.
-			if(style.c() && JNSG.a(false))
+			if(style.c() && VisualRenderer.a(false))
 			{
-				themeRenderer = new JNSH();
+				themeRenderer = new Janus.Windows.ExplorerBar.Internal.ThemeButtonRenderer();
 				if(themeRenderer.a())
 				{
 					this.PaintThemed(graphics);

@@ -33,7 +33,7 @@ namespace Janus.Windows.ExplorerBar.Design
         private TabPage basic;
         private TabPage layoutManager;
         private Button button1;
-        private JNSB layoutManagerEditor;
+        private IExplorerBarEditorPage layoutManagerEditor;
         private TabPage prev;
 
         public ExplorerBar ExplorerBar
@@ -935,7 +935,7 @@ namespace Janus.Windows.ExplorerBar.Design
         /// whichever tab is selected at that moment, so it must be set after the switch to the
         /// layouts tab.
         /// </summary>
-        private JNSB Editor
+        private IExplorerBarEditorPage Editor
         {
             get { return layoutManagerEditor; }
             set
@@ -1071,7 +1071,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 switch (prev.Name)
                 {
                     case "layoutManager":
-                        this.Editor = (JNSB)new JNSE();
+                        this.Editor = (IExplorerBarEditorPage)new JNSE();
                         break;
                     case "basic":
                         // Returning to Groups reloads the tree and the layout list, which the
