@@ -25,7 +25,6 @@ namespace Janus.Windows.ExplorerBar
 
         // Private Members.
 		private ExplorerBarGroupCollection groups;
-		private HeaderRoundCorners headerRoundedCorners;
 		private bool showFocusRectangle;
 		private bool selectable;
 		private ExplorerScrollBar scrollBar;
@@ -37,7 +36,6 @@ namespace Janus.Windows.ExplorerBar
 		private int minimumWrapWidth;
 		private bool itemsMeasured;
 		private bool singleLineForced;
-		private ImageDrawMode backgroundImageDrawMode;
 		private ImageList themeImages;
 		private ExplorerBarFormatStyle selectedItemFormatStyle;
 		private int alpha;
@@ -45,14 +43,10 @@ namespace Janus.Windows.ExplorerBar
 		private int defaultGroupImageIndex;
 		private int defaultItemImageIndex;
 		private int groupSeparation;
-		private OwnerDrawnArea ownerDrawnAreas;
 		private int rightMargin;
 		private int leftMargin;
 		private int topMargin;
 		private bool showGroupBorder;
-		private bool showToolTips;
-		private ThemedArea themedAreas;
-		private VerticalScrollBar verticalScrollBar;
 		private int columnSeparation;
 		private bool useMnemonic;
 		private VisualRenderer themeBuilder;
@@ -96,7 +90,7 @@ namespace Janus.Windows.ExplorerBar
 			this.alphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), typeof(AlphaMode), AlphaMode.Opaque);
 			this.BackColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), typeof(AlphaMode), AlphaMode.Empty);
 			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎ"), typeof(Image), null);
-			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), typeof(ImageDrawMode), ImageDrawMode.Stretched);
+			this.imageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), typeof(ImageDrawMode), ImageDrawMode.Stretched);
 			this.borderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓘᓛᓍᓎᓛᒼᓝᓢᓕᓎ"), typeof(BorderStyle), BorderStyle.SunkenLight3D);
 			this.columns = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒬᓘᓕᓞᓖᓗᓜ"), typeof(int), 1);
 			// Assigned to the field, so the 0..1 range check in the DefaultBlend setter is not
@@ -118,14 +112,14 @@ namespace Janus.Windows.ExplorerBar
 
 			this.groupSeparation = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒰᓛᓘᓞᓙᒼᓎᓙᓊᓛᓊᓝᓒᓘᓗ"), typeof(int), 10);
 			this.imageSize = (Size)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒲᓖᓊᓐᓎᒼᓒᓣᓎ"), typeof(Size), Size.Empty);
-			this.ownerDrawnAreas = (OwnerDrawnArea)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒸᓠᓗᓎᓛᒭᓛᓊᓠᓗᒪᓛᓎᓊ"), typeof(OwnerDrawnArea), OwnerDrawnArea.None);
+			this.areaOwnDraw = (OwnerDrawnArea)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒸᓠᓗᓎᓛᒭᓛᓊᓠᓗᒪᓛᓎᓊ"), typeof(OwnerDrawnArea), OwnerDrawnArea.None);
 			this.rightMargin = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒻᓒᓐᓑᓝᒶᓊᓛᓐᓒᓗ"), typeof(int), 6);
 			this.leftMargin = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒵᓎᓏᓝᒶᓊᓛᓐᓒᓗ"), typeof(int), 6);
 			this.topMargin = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒽᓘᓙᒶᓊᓛᓐᓒᓗ"), typeof(int), 6);
 			this.showGroupBorder = (bool)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒼᓑᓘᓠᒰᓛᓘᓞᓙᒫᓘᓛᓍᓎᓛ"), typeof(bool), true);
-			this.showToolTips = (bool)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒼᓑᓘᓠᒽᓘᓘᓕᒽᓒᓙᓜ"), typeof(bool), true);
-			this.themedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"), typeof(ThemedArea), ThemedArea.All);
-			this.verticalScrollBar = (VerticalScrollBar)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒿᓎᓛᓝᓒᓌᓊᓕᒼᓌᓛᓘᓕᓕᒫᓊᓛ"), typeof(VerticalScrollBar), VerticalScrollBar.Automatic);
+			this.enableToolTips = (bool)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒼᓑᓘᓠᒽᓘᓘᓕᒽᓒᓙᓜ"), typeof(bool), true);
+			this.areaThemed = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"), typeof(ThemedArea), ThemedArea.All);
+			this.verticalScrollBarMode = (VerticalScrollBar)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒿᓎᓛᓝᓒᓌᓊᓕᒼᓌᓛᓘᓕᓕᒫᓊᓛ"), typeof(VerticalScrollBar), VerticalScrollBar.Automatic);
 			this.columnSeparation = (int)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒬᓘᓕᓞᓖᓗᒼᓎᓙᓊᓛᓊᓝᓒᓘᓗ"), typeof(int), 10);
 			this.useMnemonic = (bool)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒾᓜᓎᒶᓗᓎᓖᓘᓗᓒᓌ"), typeof(bool), true);
 
@@ -544,7 +538,7 @@ namespace Janus.Windows.ExplorerBar
 
         internal bool IsOwnerDrawnArea(OwnerDrawnArea area)
 		{
-			if ((this.ownerDrawnAreas & area) != 0)
+			if ((this.areaOwnDraw & area) != 0)
 				return true;
 			else
 				return false;
@@ -649,7 +643,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 // Centered and Stretched place the image relative to the client area, while Tiled
                 // uses the inner bounds. Other modes draw no image.
-                switch (this.backgroundImageDrawMode)
+                switch (this.imageDrawMode)
 				{
                     case ImageDrawMode.Centered:
                         this.DrawCentered(g, this.BackgroundImage, this.ClientRectangle, rect);
@@ -732,16 +726,16 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifies how the background image of the ExplorerBar is drawn.")]
         public ImageDrawMode BackgroundImageDrawMode
         {
-            get { return this.backgroundImageDrawMode; }
+            get { return this.imageDrawMode; }
             set
             {
                 // Undefined values throw InvalidEnumArgumentException.
                 if (!Enum.IsDefined(typeof(ImageDrawMode), value))
                     throw new InvalidEnumArgumentException();
 
-                if (value != this.backgroundImageDrawMode)
+                if (value != this.imageDrawMode)
                 {
-                    this.backgroundImageDrawMode = value;
+                    this.imageDrawMode = value;
                     this.Invalidate(true);
                 }
             }
@@ -758,12 +752,12 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifies which corner of the groups' header should be rounded")]
         public HeaderRoundCorners HeaderRoundedCorners
         {
-            get { return this.headerRoundedCorners; }
+            get { return this.headerRoundCorners; }
             set
             {
-                if (this.headerRoundedCorners != value)
+                if (this.headerRoundCorners != value)
                 {
-                    this.headerRoundedCorners = value;
+                    this.headerRoundCorners = value;
                     Invalidate();
                 }
             }

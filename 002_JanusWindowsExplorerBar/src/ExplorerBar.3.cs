@@ -39,21 +39,21 @@ namespace Janus.Windows.ExplorerBar
                 if (this.IsVisualStyleAreas(ThemedArea.Background) && this.BackgroundThemeStyle != BackgroundThemeStyle.None)
                 {
                     // The themed gradient brush is built on first use from the first three images
-                    // of hk and shared with the border code below, so hk must hold at least three
+                    // of themeImages and shared with the border code below, so themeImages must hold at least three
                     // images.
-                    if (this.iy == null) this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                    if (this.themeBuilder == null) this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
                     // just call the function that would call a different method for each "VisualStyle"
-                    DrawBackground(g, this.BackgroundThemeStyle, this.hh, view, ExplorerArea.Background, false, false, this.Enabled, false);
+                    DrawBackground(g, this.BackgroundThemeStyle, this.innerBounds, view, ExplorerArea.Background, false, false, this.Enabled, false);
                 }
                 else
                 {
                     // Whatever brush is held at the end of the method is disposed there, so the
                     // brush returned by Background is owned by this method.
-                    brush = this.hv.Background(this.ClientRectangle);
+                    brush = this.backgroundFormatStyle.Background(this.ClientRectangle);
                     if (brush != null)
                     {
                         g.FillRectangle(brush, view);
-                        hv.Unfade();
+                        backgroundFormatStyle.Unfade();
                     }
                 }
             } catch
@@ -68,7 +68,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 // The image is placed against gr, the whole area, not against view. Partial
                 // repaints therefore line up with the rest of the image.
-                switch (hr)
+                switch (imageDrawMode)
                 {
                     case ImageDrawMode.Centered:
                         DrawCenteredImage(g, BackgroundImage, gr, view);
@@ -92,15 +92,15 @@ namespace Janus.Windows.ExplorerBar
 				// A Flat border is always drawn plainly, even when the border area is themed.
 				if (!this.IsVisualStyleAreas(ThemedArea.Border) || this.BorderStyle == BorderStyle.Flat)
 				{
-					Color col=hv.BackColor;
+					Color col=backgroundFormatStyle.BackColor;
                               
-                    // The rectangle returned by the border drawing is stored in hh. It is used for
+                    // The rectangle returned by the border drawing is stored in innerBounds. It is used for
                     // the watermark and by EnsureVisible as the visible bounds.
-                    this.hh = InternalPaint.MyDrawBorder(g, col, this.hm, ClientRectangle, this.BorderStyle);
+                    this.innerBounds = InternalPaint.MyDrawBorder(g, col, this.hm, ClientRectangle, this.BorderStyle);
 				}
 				else
 				{
-					if (this.iy == null) this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+					if (this.themeBuilder == null) this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 					
 					// Office2003, set directly or reached through Default with an Office2003
 					// VisualStyle, gets a single light border. Other styles get the gradient
@@ -108,19 +108,19 @@ namespace Janus.Windows.ExplorerBar
 					if (this.VisualStyleAreas.BorderStyle == VisualStyle.Office2003 ||
 						(this.VisualStyleAreas.BorderStyle == VisualStyle.Default && this.VisualStyle == VisualStyle.Office2003))
 					{
-						this.hh = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, rect);
+						this.innerBounds = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, rect);
 					}
 					else
 					{
-						this.hh = InternalPaint.MyDrawBorder(g,this.iy.Gradient ,rect);
-						this.hh = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, this.hh);
+						this.innerBounds = InternalPaint.MyDrawBorder(g,this.themeBuilder.Gradient ,rect);
+						this.innerBounds = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
 					}
 				}
 			}
 
             // Painted last so it lies over the background image and the border. When paintBorder
-            // is false, hh keeps the value from an earlier call.
-            WatermarkImage.Paint(g, this.hh);
+            // is false, innerBounds keeps the value from an earlier call.
+            WatermarkImage.Paint(g, this.innerBounds);
 			
 			if (brush!= null)
 			{
@@ -194,9 +194,9 @@ namespace Janus.Windows.ExplorerBar
             get
             {
                 // Created on first access, so the property never returns null.
-                if (this.hs == null)
-                    this.hs = new ExplorerBarWatermarkImage(this);
-                return this.hs;
+                if (this.watermarkImageStyle == null)
+                    this.watermarkImageStyle = new ExplorerBarWatermarkImage(this);
+                return this.watermarkImageStyle;
             }
         }
 
@@ -204,10 +204,10 @@ namespace Janus.Windows.ExplorerBar
         {
             // A watermark that was never accessed has nothing to save, and this check avoids
             // creating it just to ask.
-            if (this.hs == null)
+            if (this.watermarkImageStyle == null)
                 return false;
 
-            return this.hs.ShouldSerialize();
+            return this.watermarkImageStyle.ShouldSerialize();
         }
 
         public void ResetWatermarkImage()
@@ -241,12 +241,12 @@ namespace Janus.Windows.ExplorerBar
 		[Localizable(true)]
 		public Size ImageSize
 		{
-			get{return this.ht;}
+			get{return this.imageSize;}
 			set
 			{
-				if (this.ht!=value)
+				if (this.imageSize!=value)
 				{
-					this.ht=value;
+					this.imageSize=value;
 					ResetLayout();
 				}
 			}
@@ -260,7 +260,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// Size.Empty is the default. ResetImageSize restores it through the setter, so the
 			// layout is reset only when the size actually changes.
-			return !this.ht.Equals(Size.Empty);
+			return !this.imageSize.Equals(Size.Empty);
 		}
 		
 		/// <summary>
@@ -282,10 +282,10 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(null)]
         public ImageList ImageList
         {
-            get { return this.hu; }
+            get { return this.imageList; }
             set
             {
-                if (this.hu != value) this.hu = value;
+                if (this.imageList != value) this.imageList = value;
             }
         }
         ExplorerBar IExplorerBarOwner.ExplorerBar
@@ -302,7 +302,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.hv;
+                return this.backgroundFormatStyle;
             }
         }
         /// <summary>
@@ -311,7 +311,7 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeBackgroundFormatStyle()
         {
-            return (this.hv.ShouldSerialize());
+            return (this.backgroundFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the back color of the control to the default value
@@ -319,9 +319,9 @@ namespace Janus.Windows.ExplorerBar
         public void ResetBackgroundFormatStyle()
         {
             // Layout is reset only when the style held non-default values.
-            if (this.hv.ShouldSerialize())
+            if (this.backgroundFormatStyle.ShouldSerialize())
             {
-                this.hv.Reset();
+                this.backgroundFormatStyle.Reset();
                 ResetLayout();
             }
         }
@@ -336,7 +336,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.hw;
+                return this.groupsFormatStyle;
             }
         }
         /// <summary>
@@ -345,16 +345,16 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeGroupsFormatStyle()
         {
-            return (this.hw.ShouldSerialize());
+            return (this.groupsFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the format styles used to draw the groups to the default vales
         /// </summary>
         public void ResetGroupsFormatStyle()
         {
-            if (this.hw.ShouldSerialize())
+            if (this.groupsFormatStyle.ShouldSerialize())
             {
-                this.hw.Reset();
+                this.groupsFormatStyle.Reset();
                 ResetLayout();
             }
         }
@@ -369,7 +369,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.hx;
+                return this.specialGroupsFormatStyle;
             }
         }
         /// <summary>
@@ -378,16 +378,16 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeSpecialGroupsFormatStyle()
         {
-            return (this.hx.ShouldSerialize());
+            return (this.specialGroupsFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the SpecialGroupsFormatStyle to the default values
         /// </summary>
         public void ResetSpecialGroupsFormatStyle()
         {
-            if (this.hx.ShouldSerialize())
+            if (this.specialGroupsFormatStyle.ShouldSerialize())
             {
-                this.hx.Reset();
+                this.specialGroupsFormatStyle.Reset();
                 ResetLayout();
             }
         }
@@ -402,7 +402,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.hy;
+                return this.itemsFormatStyle;
             }
         }
         /// <summary>
@@ -411,19 +411,19 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeItemsFormatStyle()
         {
-            return (this.hy.ShouldSerialize());
+            return (this.itemsFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the itemsFormatStyle to the default values
         /// </summary>
         public void ResetItemsFormatStyle()
         {
-            if (this.hy.ShouldSerialize())
+            if (this.itemsFormatStyle.ShouldSerialize())
             {
-                this.hy.Reset();
+                this.itemsFormatStyle.Reset();
                 // Items use a Blend of 0.55 after a reset. It is assigned after Reset() so that
                 // Reset cannot replace it.
-                this.hy.Blend = 0.55f;
+                this.itemsFormatStyle.Blend = 0.55f;
                 ResetLayout();
             }
         }
@@ -438,7 +438,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.hz;
+                return this.selectedItemFormatStyle;
             }
         }
         /// <summary>
@@ -447,14 +447,14 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeSelectedtemFormatStyle()
         {
-            return (this.hz.ShouldSerialize());
+            return (this.selectedItemFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the selecteItemFormatStyle to the default values
         /// </summary>
         public void ResetSelectedItemFormatStyle()
         {
-            this.hz.Reset();
+            this.selectedItemFormatStyle.Reset();
         }
         private ExplorerBarItem CurrentItem
         {
@@ -483,12 +483,12 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(true)]
         public bool UseMnemonic
         {
-            get { return this.ic; }
+            get { return this.useMnemonic; }
             set
             {
-                if (this.ic != value)
+                if (this.useMnemonic != value)
                 {
-                    this.ic = value;
+                    this.useMnemonic = value;
                     ResetLayout();
                 }
             }
@@ -548,14 +548,14 @@ namespace Janus.Windows.ExplorerBar
         /// <returns></returns>
         public bool ShouldSerializeHoverItemFormatStyle()
         {
-            return (this.ig.ShouldSerialize());
+            return (this.hoverItemFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Resets the HoveritemsFormatStyle to the default values
         /// </summary>
         public void ResetHoverItemFormatStyle()
         {
-            this.ig.Reset();
+            this.hoverItemFormatStyle.Reset();
         }
         /// <summary>
         /// Returns the ExplorerBarFormatStyle object used to draw the items when the mouse is over them
@@ -567,7 +567,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.ig;
+                return this.hoverItemFormatStyle;
             }
         }
 
@@ -581,17 +581,17 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.ih;
+                return this.hoverGroupFormatStyle;
             }
         }
 
         public void ResetHoverGroupFormatStyle()
         {
-            this.ih.Reset();
+            this.hoverGroupFormatStyle.Reset();
         }
         public bool ShouldSerializeHoverGroupFormatStyle()
         {
-            return (this.ih.ShouldSerialize());
+            return (this.hoverGroupFormatStyle.ShouldSerialize());
         }
         /// <summary>
         /// Returns the ExplorerBarFormatStyle object used to draw the header of special groups when the mouse is over them
@@ -603,16 +603,16 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.ii;
+                return this.hoverSpecialGroupFormatStyle;
             }
         }
         public void ResetHoverSpecialGroupFormatStyle()
         {
-            this.ii.Reset();
+            this.hoverSpecialGroupFormatStyle.Reset();
         }
         public bool ShouldSerializeHoverSpecialGroupFormatStyle()
         {
-            return (this.ii.ShouldSerialize());
+            return (this.hoverSpecialGroupFormatStyle.ShouldSerialize());
         }
 
         /// <summary>
@@ -622,14 +622,14 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(10)]
         public int ColumnSeparation
         {
-            get { return this.ij; }
+            get { return this.columnSeparation; }
             set
             {
-                if (this.ij != value)
+                if (this.columnSeparation != value)
                 {
-                    this.ij = value;
-                    // Relayout is skipped unless this.it is above 1.
-                    if (this.it > 1)
+                    this.columnSeparation = value;
+                    // Relayout is skipped unless this.columns is above 1.
+                    if (this.columns > 1)
                         ResetLayout();
                 }
             }
@@ -641,12 +641,12 @@ namespace Janus.Windows.ExplorerBar
         [Description("The vertical space, in pixels, between groups.")]
         public int GroupSeparation
         {
-            get { return this.ik; }
+            get { return this.groupSeparation; }
             set
             {
-                if (this.ik != value)
+                if (this.groupSeparation != value)
                 {
-                    this.ik = value;
+                    this.groupSeparation = value;
                     ResetLayout();
                 }
             }
@@ -658,12 +658,12 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(6)]
         public int LeftMargin
         {
-            get { return this.il; }
+            get { return this.leftMargin; }
             set
             {
-                if (this.il != value)
+                if (this.leftMargin != value)
                 {
-                    this.il = value;
+                    this.leftMargin = value;
                     ResetLayout();
                 }
             }
@@ -675,12 +675,12 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(6)]
         public int RightMargin
         {
-            get { return this.im; }
+            get { return this.rightMargin; }
             set
             {
-                if (this.im != value)
+                if (this.rightMargin != value)
                 {
-                    this.im = value;
+                    this.rightMargin = value;
                     ResetLayout();
                 }
             }
@@ -692,12 +692,12 @@ namespace Janus.Windows.ExplorerBar
         [DefaultValue(6)]
         public int TopMargin
         {
-            get { return this.io; }
+            get { return this.topMargin; }
             set
             {
-                if (this.io != value)
+                if (this.topMargin != value)
                 {
-                    this.io = value;
+                    this.topMargin = value;
                     ResetLayout();
                 }
             }
@@ -755,17 +755,17 @@ namespace Janus.Windows.ExplorerBar
             // bounds, so it has to run exactly once per visibility change.
             int dif = 0;
             int dif1 = 0;
-            if (gs.Visible)
+            if (scrollBar.Visible)
             {
-                dif -= this.gs.Width;
+                dif -= this.scrollBar.Width;
             }
-            else dif += gs.Width;
+            else dif += scrollBar.Width;
 
             if (this.RightToLeft == RightToLeft.Yes)
-                if (gs.Visible) dif1 += this.gs.Width;
-                else dif1 -= this.gs.Width;
+                if (scrollBar.Visible) dif1 += this.scrollBar.Width;
+                else dif1 -= this.scrollBar.Width;
 
-            foreach (ExplorerBarGroup gr in this.hj)
+            foreach (ExplorerBarGroup gr in this.groups)
             {
                 if (gr.Visible)
                 {
@@ -811,14 +811,14 @@ namespace Janus.Windows.ExplorerBar
             Rectangle rec = group.HeaderFullBounds;
             if (rec.IsEmpty) rec = group.HeaderBounds;
 
-            // Counts how many 8-pixel scroller steps bring the header top down to hh.Top. Example:
+            // Counts how many 8-pixel scroller steps bring the header top down to innerBounds.Top. Example:
             // header Y -20 and top 2 go -20, -12, -4, 4, so three steps and iw drops by 3.
             // ResetLayout then places everything from the new iw.
-            if (group.HeaderBounds.Top < hh.Top && iw > 0)
+            if (group.HeaderBounds.Top < innerBounds.Top && iw > 0)
             {
                 int t = group.HeaderBounds.Y;
                 int offs = iw;
-                while (t < hh.Top || iw == 0)
+                while (t < innerBounds.Top || iw == 0)
                 {
                     t += 8;
                     offs--;
@@ -826,13 +826,13 @@ namespace Janus.Windows.ExplorerBar
                 iw = offs;
                 this.ResetLayout();
             }
-            else if (rec.Bottom > hh.Bottom)
+            else if (rec.Bottom > innerBounds.Bottom)
             {
                 // Same counting in the other direction. A bottom of 300 against a visible bottom
                 // of 280 goes 300, 292, 284, 276, so iw grows by 3.
                 int bt = rec.Bottom;
                 int offs = iw;
-                while (bt > hh.Bottom || iw == gs.Maximum)
+                while (bt > innerBounds.Bottom || iw == scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;
@@ -861,11 +861,11 @@ namespace Janus.Windows.ExplorerBar
                     Update();
                 }
             // Same 8-pixel step counting as for groups, using the item's own bounds.
-            if (item.Bounds.Y < hh.Top && iw > 0)
+            if (item.Bounds.Y < innerBounds.Top && iw > 0)
             {
                 int t = item.Bounds.Y;
                 int offs = iw;
-                while (t < hh.Top || iw == 0)
+                while (t < innerBounds.Top || iw == 0)
                 {
                     t += 8;
                     offs--;
@@ -873,11 +873,11 @@ namespace Janus.Windows.ExplorerBar
                 iw = offs;
                 this.ResetLayout();
             }
-            else if (item.Bounds.Bottom > hh.Bottom)
+            else if (item.Bounds.Bottom > innerBounds.Bottom)
             {
                 int bt = item.Bounds.Bottom;
                 int offs = iw;
-                while (bt > hh.Bottom || iw == gs.Maximum)
+                while (bt > innerBounds.Bottom || iw == scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;
@@ -904,13 +904,13 @@ namespace Janus.Windows.ExplorerBar
                         // increases Value.
                         if (dif < 0)
                         {
-                            if (gs.Visible)
-                                gs.Value += 1;
+                            if (scrollBar.Visible)
+                                scrollBar.Value += 1;
                         }
                         else if (dif > 0)
                         {
-                            if (this.gs.Visible)
-                                gs.Value -= 1;
+                            if (this.scrollBar.Visible)
+                                scrollBar.Value -= 1;
                         }
                     }
         }
@@ -948,13 +948,13 @@ namespace Janus.Windows.ExplorerBar
             // difference is taken before iw is overwritten, because iw holds the offset already
             // applied to the bounds. Example: iw 3 and Value 5 give -16, so every header and item
             // moves up 16 pixels.
-            int difference = (iw-gs.Value)*8;
-            iw = gs.Value;
+            int difference = (iw-scrollBar.Value)*8;
+            iw = scrollBar.Value;
 
             Rectangle r;
             // Bounds are shifted in place instead of through a full relayout. Items of collapsed
             // groups are left as they are.
-            foreach (ExplorerBarGroup gr in this.hj)
+            foreach (ExplorerBarGroup gr in this.groups)
             {
                 if (gr.Visible)
                 {
@@ -1355,14 +1355,14 @@ namespace Janus.Windows.ExplorerBar
             switch (e.KeyData)
             {
                 case Keys.PageUp:
-                    if (this.gs != null)
-                        if (this.gs.Visible)
-                            this.gs.Value -= this.gs.LargeChange;
+                    if (this.scrollBar != null)
+                        if (this.scrollBar.Visible)
+                            this.scrollBar.Value -= this.scrollBar.LargeChange;
                     break;
                 case Keys.PageDown:
-                    if (this.gs != null)
-                        if (this.gs.Visible)
-                            this.gs.Value += this.gs.LargeChange;
+                    if (this.scrollBar != null)
+                        if (this.scrollBar.Visible)
+                            this.scrollBar.Value += this.scrollBar.LargeChange;
                     break;
                 case Keys.Enter:
                 case Keys.Space:

@@ -60,7 +60,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // Clears each group's header rectangle so no position from the old direction is kept
             // before relayout.
-            foreach (ExplorerBarGroup group in hj)
+            foreach (ExplorerBarGroup group in groups)
             {
                 group.ItemsArea = Rectangle.Empty;
             }
@@ -250,7 +250,7 @@ namespace Janus.Windows.ExplorerBar
             // Spans are summed, not groups, so a group with ColumnSpan 0 adds nothing here. If
             // fewer spans are visible than Columns, fewer columns are used, so the groups stretch
             // across the width.
-            foreach (ExplorerBarGroup foo in this.hj)
+            foreach (ExplorerBarGroup foo in this.groups)
             {
                 if (foo.Visible)
                 {
@@ -269,9 +269,9 @@ namespace Janus.Windows.ExplorerBar
                 cPanels = 1;
             }
 
-            // Columns share the space left after the gaps (ij) between them; for example 300
+            // Columns share the space left after the gaps (columnSeparation) between them; for example 300
             // pixels, 3 columns and a gap of 10 give (300 - 20) / 3 = 93.
-            int panelWidth = (availableSpace - ((cPanels - 1) * this.ij)) / cPanels;
+            int panelWidth = (availableSpace - ((cPanels - 1) * this.columnSeparation)) / cPanels;
             if (panelWidth < 0)
             {
                 panelWidth = 0;
@@ -293,8 +293,8 @@ namespace Janus.Windows.ExplorerBar
             int itemControlHeight;
             Rectangle itemControlRectangle;
 
-            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.hw);
-            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.hy);
+            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.groupsFormatStyle);
+            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.itemsFormatStyle);
 
             this.ip = false;
 
@@ -304,7 +304,7 @@ namespace Janus.Windows.ExplorerBar
 
             // The layout is shifted up by the scroll position, counted in steps of 8 pixels. The
             // same shift is added back at the end to get the full content height.
-            offset = this.hh.Top + this.io - this.iw * 8;
+            offset = this.innerBounds.Top + this.topMargin - this.iw * 8;
             for (int i = 0; i < cPanels; i++)
             {
                 spans[i] = offset;
@@ -314,13 +314,13 @@ namespace Janus.Windows.ExplorerBar
             int currentOffset = offset;
 
             int currentSpan = 1;
-            int currentLeft = this.hh.Left + this.il;
+            int currentLeft = this.innerBounds.Left + this.leftMargin;
             // Pixels lost to integer division; with the numbers above, 300 - 20 - 279 = 1. The
             // last column of a row is widened by this much so the row fills the whole width.
-            int modWidth = availableSpace - ((cPanels - 1) * this.ij) - panelWidth * cPanels;
+            int modWidth = availableSpace - ((cPanels - 1) * this.columnSeparation) - panelWidth * cPanels;
             int xpanelWidth = panelWidth;
             bool hasItems = false;
-            foreach (ExplorerBarGroup group in this.hj)
+            foreach (ExplorerBarGroup group in this.groups)
             {
                 panelWidth = xpanelWidth;
 
@@ -344,14 +344,14 @@ namespace Janus.Windows.ExplorerBar
 
                     if (currentSpan == 1)
                     {
-                        currentLeft = this.hh.Left + this.il;
+                        currentLeft = this.innerBounds.Left + this.leftMargin;
                     }
                     else
                     {
                         // spanToGo still holds the previous group's span here, so this moves past
                         // that group. One pixel is taken back per spanned column; with 93, a gap
                         // of 10 and a span of 1, the step is 102.
-                        currentLeft += (panelWidth + this.ij) * spanToGo - spanToGo;
+                        currentLeft += (panelWidth + this.columnSeparation) * spanToGo - spanToGo;
                     }
 
                     // Resolve formatting
@@ -399,7 +399,7 @@ namespace Janus.Windows.ExplorerBar
                     panelWidth = xpanelWidth * spanToGo;
                     if (spanToGo > 1)
                     {
-                        panelWidth += (spanToGo - 1) * this.ij;
+                        panelWidth += (spanToGo - 1) * this.columnSeparation;
                     }
 
                     itemHeight = group.HeaderHeight;
@@ -485,7 +485,7 @@ namespace Janus.Windows.ExplorerBar
                             }
                         }
 
-                        offset += this.ik;
+                        offset += this.groupSeparation;
                         // Update span for next column.
                         for (int col = 0; col < spanToGo; col++)
                         {
@@ -603,7 +603,7 @@ namespace Janus.Windows.ExplorerBar
                         // no space.
                         if (group.ItemAreas.Height > 1 || group.ItemsArea.Height != 0)
                         {
-                            offset += this.ik;
+                            offset += this.groupSeparation;
                         }
 
                         // This runs after the offset has been advanced, so a group with nothing
@@ -661,23 +661,23 @@ namespace Janus.Windows.ExplorerBar
 
             // Removes the gap added after the last group, then takes back the scroll shift, so ir
             // holds the content height whatever the scroll position.
-            offset -= this.ik;
+            offset -= this.groupSeparation;
             offset += this.iw * 8;
             this.ir = offset;
 
             // Content shorter than the client area is counted as filling it, so the scroll range
             // is never smaller than the page.
-            if (offset < this.hh.Bottom)
+            if (offset < this.innerBounds.Bottom)
             {
-                offset = this.hh.Bottom;
+                offset = this.innerBounds.Bottom;
             }
 
-            int clientWorkingArea = this.hh.Height / 8;
+            int clientWorkingArea = this.innerBounds.Height / 8;
             // The range is counted in 8-pixel steps. For a height of 400, the page is 50 steps; an
             // offset of 410 gives 50, which equals the page but still overflows, so it becomes 51
             // and the bar is enabled.
             int scrollTest = offset / 8 - 1;
-            if (scrollTest == clientWorkingArea && offset > this.hh.Bottom)
+            if (scrollTest == clientWorkingArea && offset > this.innerBounds.Bottom)
             {
                 scrollTest += 1;
             }
@@ -685,32 +685,32 @@ namespace Janus.Windows.ExplorerBar
 
             if (clientWorkingArea >= scrollTest)
             {
-                this.gs.Enabled = false;
+                this.scrollBar.Enabled = false;
             }
             else
             {
-                this.gs.Enabled = true;
+                this.scrollBar.Enabled = true;
             }
-            if (this.iv == VerticalScrollBar.Never)
+            if (this.verticalScrollBarMode == VerticalScrollBar.Never)
             {
-                if (this.gs.Visible)
+                if (this.scrollBar.Visible)
                 {
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
                     this.RefreshLayout();
                 }
                 else
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
             }
-            else if (!this.gs.Enabled && this.iv == VerticalScrollBar.Automatic)
+            else if (!this.scrollBar.Enabled && this.verticalScrollBarMode == VerticalScrollBar.Automatic)
             {
-                if (this.gs.Visible)
+                if (this.scrollBar.Visible)
                 {
-                    this.gs.Visible = false;
-                    if (!this.ja && !this.gs.Visible)
+                    this.scrollBar.Visible = false;
+                    if (!this.ja && !this.scrollBar.Visible)
                     {
                         if (this.hq)
                         {
-                            this.hp = 30 + this.gs.Width + 1;
+                            this.hp = 30 + this.scrollBar.Width + 1;
                         }
 
                         this.MeasureGroups(g, inheritedFormatStyle);
@@ -718,13 +718,13 @@ namespace Janus.Windows.ExplorerBar
                 }
                 else
                 {
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
                 }
             }
-            else if (!this.gs.Visible)
+            else if (!this.scrollBar.Visible)
             {
-                this.gs.Visible = true;
-                if (!this.ja && this.gs.Visible)
+                this.scrollBar.Visible = true;
+                if (!this.ja && this.scrollBar.Visible)
                 {
                     if (this.hq)
                     {
@@ -736,7 +736,7 @@ namespace Janus.Windows.ExplorerBar
             }
             else
             {
-                this.gs.Visible = true;
+                this.scrollBar.Visible = true;
             }
         }
 
@@ -793,21 +793,21 @@ namespace Janus.Windows.ExplorerBar
             int scrollWidth = SystemInformation.VerticalScrollBarArrowHeight;
             if (this.RightToLeft == RightToLeft.No)
             {
-                this.gs.SetBounds(this.hh.Right - scrollWidth, this.hh.Top, scrollWidth, this.hh.Height);
+                this.scrollBar.SetBounds(this.innerBounds.Right - scrollWidth, this.innerBounds.Top, scrollWidth, this.innerBounds.Height);
             }
             else
             {
-                this.gs.SetBounds(this.hh.Left, this.hh.Top, scrollWidth, this.hh.Height);
+                this.scrollBar.SetBounds(this.innerBounds.Left, this.innerBounds.Top, scrollWidth, this.innerBounds.Height);
             }
 
-            int offset = this.hh.Top + this.io - this.iw * 8;
-            int left = this.hh.Left + this.il;
+            int offset = this.innerBounds.Top + this.topMargin - this.iw * 8;
+            int left = this.innerBounds.Left + this.leftMargin;
             int availableSpace = 0;
             // Space is taken for the bar only while it shows. In right-to-left layout the content
             // also starts after it.
-            if (this.gs.Visible)
+            if (this.scrollBar.Visible)
             {
-                availableSpace = this.hh.Width - this.il - this.im - scrollWidth;
+                availableSpace = this.innerBounds.Width - this.leftMargin - this.rightMargin - scrollWidth;
                 if (this.RightToLeft == RightToLeft.Yes)
                 {
                     left += scrollWidth;
@@ -815,12 +815,12 @@ namespace Janus.Windows.ExplorerBar
             }
             else
             {
-                availableSpace = this.hh.Width - this.il - this.im;
+                availableSpace = this.innerBounds.Width - this.leftMargin - this.rightMargin;
             }
 
             // Any column count other than 1 uses the multi-column layout, which also decides the
             // scroll bar itself. With no groups, this single-column pass runs instead.
-            if (this.it != 1 && this.hj.Count > 0)
+            if (this.columns != 1 && this.groups.Count > 0)
             {
                 this.MeasureGroups(g, inheritedFormatStyle, availableSpace);
                 return;
@@ -831,11 +831,11 @@ namespace Janus.Windows.ExplorerBar
             int groupContainerHeight;
             Rectangle groupContainerRectangle;
 
-            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.hw);
-            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.hy);
+            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.groupsFormatStyle);
+            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.itemsFormatStyle);
 
             bool hasItems = false;
-            foreach (ExplorerBarGroup group in this.hj)
+            foreach (ExplorerBarGroup group in this.groups)
             {
                 if (group.Visible)
                 {
@@ -931,7 +931,7 @@ namespace Janus.Windows.ExplorerBar
                             }
                         }
 
-                        offset += this.ik;
+                        offset += this.groupSeparation;
 
                         #endregion
 
@@ -1064,7 +1064,7 @@ namespace Janus.Windows.ExplorerBar
 
                         if (group.ItemAreas.Height > 1 || group.ItemsArea.Height != 0)
                         {
-                            offset += this.ik;
+                            offset += this.groupSeparation;
                         }
 
                         if (!hasItems)
@@ -1102,18 +1102,18 @@ namespace Janus.Windows.ExplorerBar
             finalFormatStyle.Release();
             this.ho = true;
 
-            offset -= this.ik;
+            offset -= this.groupSeparation;
             offset += this.iw * 8;
             this.ir = offset;
 
-            if (offset < this.hh.Bottom)
+            if (offset < this.innerBounds.Bottom)
             {
-                offset = this.hh.Bottom;
+                offset = this.innerBounds.Bottom;
             }
 
-            int clientWorkingArea = this.hh.Height / 8;
+            int clientWorkingArea = this.innerBounds.Height / 8;
             int scrollTest = offset / 8 - 1;
-            if (scrollTest == clientWorkingArea && offset > this.hh.Bottom)
+            if (scrollTest == clientWorkingArea && offset > this.innerBounds.Bottom)
             {
                 scrollTest += 1;
             }
@@ -1121,37 +1121,37 @@ namespace Janus.Windows.ExplorerBar
 
             if (clientWorkingArea >= scrollTest)
             {
-                this.gs.Enabled = false;
+                this.scrollBar.Enabled = false;
             }
             else
             {
-                this.gs.Enabled = true;
+                this.scrollBar.Enabled = true;
             }
 
             // In this single-column path, the scroll position is reset whenever the bar is hidden,
             // so the content isn't left shifted up with no way to scroll back.
-            if (this.iv == VerticalScrollBar.Never)
+            if (this.verticalScrollBarMode == VerticalScrollBar.Never)
             {
                 this.iw = 0;
-                if (this.gs.Visible)
+                if (this.scrollBar.Visible)
                 {
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
                     this.RefreshLayout();
                 }
                 else
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
             }
-            else if (!this.gs.Enabled && this.iv == VerticalScrollBar.Automatic)
+            else if (!this.scrollBar.Enabled && this.verticalScrollBarMode == VerticalScrollBar.Automatic)
             {
                 this.iw = 0;
-                if (this.gs.Visible)
+                if (this.scrollBar.Visible)
                 {
-                    this.gs.Visible = false;
-                    if (!this.gs.Visible)
+                    this.scrollBar.Visible = false;
+                    if (!this.scrollBar.Visible)
                     {
                         if (this.hq)
                         {
-                            this.hp = 30 + this.gs.Width;
+                            this.hp = 30 + this.scrollBar.Width;
                         }
 
                         this.MeasureGroups(g, inheritedFormatStyle);
@@ -1159,13 +1159,13 @@ namespace Janus.Windows.ExplorerBar
                 }
                 else
                 {
-                    this.gs.Visible = false;
+                    this.scrollBar.Visible = false;
                 }
             }
-            else if (!this.gs.Visible)
+            else if (!this.scrollBar.Visible)
             {
-                this.gs.Visible = true;
-                if (this.gs.Visible)
+                this.scrollBar.Visible = true;
+                if (this.scrollBar.Visible)
                 {
                     if (this.hq)
                     {
@@ -1177,7 +1177,7 @@ namespace Janus.Windows.ExplorerBar
             }
             else
             {
-                this.gs.Visible = true;
+                this.scrollBar.Visible = true;
             }
 
             // Keeps the overlay above the container controls made visible during layout.
@@ -1190,11 +1190,11 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return this.it;
+                return this.columns;
             }
             set
             {
-                if (this.it != value)
+                if (this.columns != value)
                 {
                     // Zero or negative values throw. Setting the same value does nothing, so it
                     // doesn't relayout.
@@ -1204,7 +1204,7 @@ namespace Janus.Windows.ExplorerBar
                     }
                     else
                     {
-                        this.it = value;
+                        this.columns = value;
                         this.RefreshLayout();
                     }
                 }
@@ -1231,7 +1231,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return iv;
+                return verticalScrollBarMode;
             }
             set
             {
@@ -1242,9 +1242,9 @@ namespace Janus.Windows.ExplorerBar
                 }
                 else
                 {
-                    if (iv != value)
+                    if (verticalScrollBarMode != value)
                     {
-                        iv = value;
+                        verticalScrollBarMode = value;
                         this.RefreshLayout();
                     }
                 }
@@ -1257,19 +1257,19 @@ namespace Janus.Windows.ExplorerBar
             // so layout goes on.
             try
             {
-                this.gs.MinValue = minValue;
-                this.gs.MaxValue = maxValue;
+                this.scrollBar.MinValue = minValue;
+                this.scrollBar.MaxValue = maxValue;
                 // LargeChange is kept at 1 or more even when the client area is under 8 pixels
                 // tall.
                 if (largeChange > 0)
                 {
-                    this.gs.LargeChange = largeChange;
+                    this.scrollBar.LargeChange = largeChange;
                 }
                 else
                 {
-                    this.gs.LargeChange = 1;
+                    this.scrollBar.LargeChange = 1;
                 }
-                this.gs.SmallChange = smallChange;
+                this.scrollBar.SmallChange = smallChange;
             }
             catch { }
         }
@@ -1279,7 +1279,7 @@ namespace Janus.Windows.ExplorerBar
             // Built from the control's own colors. The caller owns the result and must Release it.
             ExplorerBarFormatStyle df = new ExplorerBarFormatStyle();
 
-            df.SetDefaults(this.jw, this.GetStyleContext(), this.GetStyleOwner());
+            df.SetDefaults(this.alpha, this.GetStyleContext(), this.GetStyleOwner());
             df.BackColor = this.BackColor;
             df.ForeColor = this.ForeColor;
             return df;
@@ -1313,12 +1313,12 @@ namespace Janus.Windows.ExplorerBar
         {
             // Pushes the current visual style to every style object, so system color changes are
             // picked up.
-            hv.SetVisualStyle(this.VisualStyle);
-            hw.SetVisualStyle(this.VisualStyle);
-            hy.SetVisualStyle(this.VisualStyle);
-            hx.SetVisualStyle(this.VisualStyle);
-            ig.SetVisualStyle(this.VisualStyle);
-            hz.SetVisualStyle(this.VisualStyle);
+            backgroundFormatStyle.SetVisualStyle(this.VisualStyle);
+            groupsFormatStyle.SetVisualStyle(this.VisualStyle);
+            itemsFormatStyle.SetVisualStyle(this.VisualStyle);
+            specialGroupsFormatStyle.SetVisualStyle(this.VisualStyle);
+            hoverItemFormatStyle.SetVisualStyle(this.VisualStyle);
+            selectedItemFormatStyle.SetVisualStyle(this.VisualStyle);
         }
 
         private void OnPaintBackgroundInternal(Graphics g, Rectangle rect)
@@ -1347,7 +1347,7 @@ namespace Janus.Windows.ExplorerBar
             // Style chain: control defaults, then the items style, then the group's item style,
             // then the item's own style when an item is given.
             ExplorerBarFormatStyle columnFormatStyle
-                = currentFormatStyle.Inherit(this.hy);
+                = currentFormatStyle.Inherit(this.itemsFormatStyle);
 
             columnFormatStyle = columnFormatStyle.Inherit(group.ItemsFormatStyle);
             if (item != null)
@@ -1358,18 +1358,18 @@ namespace Janus.Windows.ExplorerBar
             container.InitContainer(columnFormatStyle);
 
             // Create item inner area BgImage
-            if (hasTheme && columnFormatStyle.BackgroundThemeStyle != BackgroundThemeStyle.None && this.iy == null)
+            if (hasTheme && columnFormatStyle.BackgroundThemeStyle != BackgroundThemeStyle.None && this.themeBuilder == null)
             {
-                this.iy = new ThemedBackgroundImage(hk.Images[0], hk.Images[1], hk.Images[2]);
+                this.themeBuilder = new ThemedBackgroundImage(themeImages.Images[0], themeImages.Images[1], themeImages.Images[2]);
             }
         }
 
         internal bool UseFlatBorder(ExplorerBarGroup group)
         {
-            // Default falls back to the control-wide setting jc.
+            // Default falls back to the control-wide setting showGroupBorder.
             if (group.ShowGroupBorder == TriState.Default)
             {
-                return jc;
+                return showGroupBorder;
             }
             else
             {

@@ -25,29 +25,29 @@ namespace Janus.Windows.ExplorerBar
 			bool muestrc = false;
 			Rectangle clientRectangle;
 			if (it != 1)
-				clientRectangle = new Rectangle( group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, hh.Bottom + group.CalcClientRectangle().Height );
+				clientRectangle = new Rectangle( group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
 			else
-				clientRectangle = new Rectangle( hh.Left, group.SelectClientRectangle().Bottom, hh.Width, hh.Bottom + group.CalcClientRectangle().Height );
+				clientRectangle = new Rectangle( innerBounds.Left, group.SelectClientRectangle().Bottom, innerBounds.Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
 
 			Region clientRegion = new Region( clientRectangle );
 			Graphics gImage=null;
 			Graphics gImgComplete=null;
 			Bitmap imgComplete = null;
-			Rectangle actualTotalRect = hh;
+			Rectangle actualTotalRect = innerBounds;
             Brush bg = null;
 			Graphics gtb = this.CreateGraphics();
 			Graphics gb = this.CreateGraphics();
-			// Frames painted through gb stay inside hh.
-			gb.Clip = new Region( hh);
+			// Frames painted through gb stay inside innerBounds.
+			gb.Clip = new Region( innerBounds);
 			
 			EmptyCache();
 			bool shouldStop = true;
 			int dlargo = 0;
-            // iy is built lazily from the first three images of hk, so hk must hold at least three
-            // images whenever jl is set or the background is themed.
-            if (this.jl && this.iy == null)
+            // themeBuilder is built lazily from the first three images of themeImages, so themeImages must hold at least three
+            // images whenever enableWindowsThemes is set or the background is themed.
+            if (this.enableWindowsThemes && this.themeBuilder == null)
             {
-                this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
             }
 			ExplorerBarFormatStyle fs;
 			ExplorerBarFormatStyle hfs;
@@ -55,16 +55,16 @@ namespace Janus.Windows.ExplorerBar
 			// focus header style on top.
 			if (group.SpecialGroup)
 			{
-				fs = style.Extend(this.hx);
-				hfs = fs.Extend(this.ii);
+				fs = style.Extend(this.specialGroupsFormatStyle);
+				hfs = fs.Extend(this.hoverSpecialGroupFormatStyle);
 			}
 			else
 			{
-				fs = style.Extend(this.hw);
-				hfs = fs.Extend(this.ih);
+				fs = style.Extend(this.groupsFormatStyle);
+				hfs = fs.Extend(this.hoverGroupFormatStyle);
 			}
-			if (this.IsThemedArea(ThemedArea.Background) && this.iy == null)
-				this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+			if (this.IsThemedArea(ThemedArea.Background) && this.themeBuilder == null)
+				this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 			// The group has just been collapsed, so the closing animation plays here. The else
 			// branch plays the opening one.
 			if(!group.Expanded)
@@ -79,21 +79,21 @@ namespace Janus.Windows.ExplorerBar
 				Region tmpRegion = new Region( clientRectangle );
 
 
-				// Returns before any bitmap is allocated only when both sides of hh are
+				// Returns before any bitmap is allocated only when both sides of innerBounds are
 				// non-positive. _collapsed is reset first so the group is not left marked.
-				if (hh.Width <= 0 && hh.Height <= 0)
+				if (innerBounds.Width <= 0 && innerBounds.Height <= 0)
 				{
 					group._collapsed = false;
 					return;
 				}
-				imgGroup = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Height, gtb);
-				imgComplete = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Height, gtb);
+				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Height, gtb);
+				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Height, gtb);
 				gImage = Graphics.FromImage(imgGroup);
 				gImgComplete = Graphics.FromImage(imgComplete);
-				Rectangle tmpRectComplete = new Rectangle(0,0, hh.Width, hh.Bottom + group.CalcClientRectangle().Height );
-				this.RenderBackground(gImgComplete, hh);
+				Rectangle tmpRectComplete = new Rectangle(0,0, innerBounds.Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
+				this.RenderBackground(gImgComplete, innerBounds);
 				bg = new SolidBrush(Color.Transparent);
-				gImage.FillRectangle( bg, hh );
+				gImage.FillRectangle( bg, innerBounds );
 				bg.Dispose();
 				bg= null;
 				gImage.Clip = tmpRegion;
@@ -101,7 +101,7 @@ namespace Janus.Windows.ExplorerBar
                 this.DrawControlBackground(gImgComplete, tmpRectComplete);
 			
 				// Fade effect
-				if( this.jd == Janus.Windows.ExplorerBar.Effect.Fade)
+				if( this.effect == Janus.Windows.ExplorerBar.Effect.Fade)
 				{
                     this.FadeOut(gImage, group.CalcClientRectangle(), 190);
 				}
@@ -140,9 +140,9 @@ namespace Janus.Windows.ExplorerBar
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
-				// hh loses the group's client height after the animation, here and in the expand
+				// innerBounds loses the group's client height after the animation, here and in the expand
 				// branch.
-				this.hh.Height -= group.CalcClientRectangle().Height;
+				this.innerBounds.Height -= group.CalcClientRectangle().Height;
 				group._collapsed = false;
 				// ja is cleared before the relayout and repaint that follow the animation.
 				ja = false;
@@ -154,17 +154,17 @@ namespace Janus.Windows.ExplorerBar
 			}
 			else
 			{
-				// RecalcLayout for the expanded group can change gs.Visible. If it turns on, it is
+				// RecalcLayout for the expanded group can change scrollBar.Visible. If it turns on, it is
 				// kept hidden while the frames are drawn. After the loop it is restored and a full
 				// relayout replaces the plain invalidate.
-				bool vislargeIL = gs.Visible;
+				bool vislargeIL = scrollBar.Visible;
 				RecalcLayout(gtb,style);
-				bool nvislargeIL = gs.Visible;
+				bool nvislargeIL = scrollBar.Visible;
 				if( nvislargeIL != vislargeIL)
 				{
 					if(nvislargeIL)
 					{
-						gs.Visible = false;
+						scrollBar.Visible = false;
 						ho = true;
 						muestrc = true;
 					}
@@ -176,25 +176,25 @@ namespace Janus.Windows.ExplorerBar
 
 
 				if (it == 1)
-					clientRectangle = new Rectangle(0, group.SelectClientRectangle().Bottom, this.ClientRectangle.Width, hh.Height + group.CalcClientRectangle().Bottom);
+					clientRectangle = new Rectangle(0, group.SelectClientRectangle().Bottom, this.ClientRectangle.Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
 				else
-					clientRectangle = new Rectangle(group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, hh.Height + group.CalcClientRectangle().Bottom);
+					clientRectangle = new Rectangle(group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
 				Region tmpRegion = new Region(clientRectangle);
 
-				if (hh.Width <= 0 && hh.Height <= 0)
+				if (innerBounds.Width <= 0 && innerBounds.Height <= 0)
 					return;
 
 				// Expand: the image starts one client height above the header bottom and slides
 				// down 15 px per frame. The last frame snaps to imgstarty plus the client height.
 				int imgstarty = group.SelectClientRectangle().Bottom - group.CalcClientRectangle().Height;
 
-				imgGroup = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Bottom, gtb);
+				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Bottom, gtb);
 				gImage = Graphics.FromImage( imgGroup);
 
-				imgComplete = new Bitmap(hh.Width, hh.Height + group.CalcClientRectangle().Bottom, gtb );
+				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Bottom, gtb );
 				gImgComplete=Graphics.FromImage(imgComplete);
 
-				Rectangle tmpRectComplete = new Rectangle(0,0, ClientRectangle.Width, hh.Height + group.CalcClientRectangle().Bottom);
+				Rectangle tmpRectComplete = new Rectangle(0,0, ClientRectangle.Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
 
 				gImage.Clip = tmpRegion;
 				bg = new SolidBrush(Color.Transparent);
@@ -205,7 +205,7 @@ namespace Janus.Windows.ExplorerBar
 				bg = null;
 
 				// Fade effect
-				if( this.jd == Janus.Windows.ExplorerBar.Effect.Fade)
+				if( this.effect == Janus.Windows.ExplorerBar.Effect.Fade)
 				{
                     this.FadeOut(gImage, group.CalcClientRectangle(), 190);
 				}
@@ -236,8 +236,8 @@ namespace Janus.Windows.ExplorerBar
 				}
 				ja = false;
 				// Puts back the visibility that the relayout computed before the animation.
-				gs.Visible = nvislargeIL;
-				this.hh.Height -= group.CalcClientRectangle().Height;
+				scrollBar.Visible = nvislargeIL;
+				this.innerBounds.Height -= group.CalcClientRectangle().Height;
 				if(muestrc)
 					RecalcLayout(true);
 				else
@@ -299,15 +299,15 @@ namespace Janus.Windows.ExplorerBar
 		{
 			get
 			{
-				return jc;
+				return showGroupBorder;
 			}
 			set
 			{
 				// Only a real change repaints. ip picks between a full relayout and a plain
 				// invalidate.
-				if(this.jc != value)
+				if(this.showGroupBorder != value)
 				{
-					this.jc = value;
+					this.showGroupBorder = value;
 					if(ip)
 					{
 						RecalcLayout(true);
@@ -325,12 +325,12 @@ namespace Janus.Windows.ExplorerBar
 		{
 			get
 			{
-				return jd;
+				return effect;
 			}
 			set
 			{
 				// No repaint here; the new effect applies from the next expand or collapse.
-				jd = value;
+				effect = value;
 			}
 		}
 
@@ -342,15 +342,15 @@ namespace Janus.Windows.ExplorerBar
 		{
 			get
 			{
-				return this.je;
+				return this.defaultItemImageIndex;
 			}
 			set
 			{
 				// A change forces relayout because button items with no usable index of their own
 				// fall back to this one.
-				if(this.je != value)
+				if(this.defaultItemImageIndex != value)
 				{
-					this.je = value;
+					this.defaultItemImageIndex = value;
 					RecalcLayout(true);
 				}
 			}
@@ -362,13 +362,13 @@ namespace Janus.Windows.ExplorerBar
 		{
 			get
 			{
-				return this.jf;
+				return this.defaultGroupImageIndex;
 			}
 			set
 			{
-				if(this.jf != value)
+				if(this.defaultGroupImageIndex != value)
 				{
-					this.jf = value;
+					this.defaultGroupImageIndex = value;
 					RecalcLayout(true);
 				}
 			}
@@ -378,7 +378,7 @@ namespace Janus.Windows.ExplorerBar
 		/// Returns the image-list index for a button item, or -1. Disabled index first, when the
 		/// item, its group or the control is disabled. Then the selected index when the item is id,
 		/// then the focus index when it is focused. After those comes ImageIndex, then the default
-		/// je. An index outside hu is skipped and the next choice is tried. Items with their own
+		/// defaultItemImageIndex. An index outside imageList is skipped and the next choice is tried. Items with their own
 		/// Image or Icon always get -1, so DrawItem draws those directly.
 		/// </summary>
 		private int SelectImageIndexListLarge(ExplorerBarItem exbi)
@@ -389,27 +389,27 @@ namespace Janus.Windows.ExplorerBar
 				{
 					try
 					{
-						if(hu != null)
+						if(imageList != null)
 						{
 							if(!exbi.Enabled || !Enabled || !exbi.Group.Enabled )
 							{
-								if(exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < hu.Images.Count)
+								if(exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < imageList.Images.Count)
 									return exbi.ImageDisabledIndex;
 							}
 							else if( exbi == id)
 							{
-								if(exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex <hu.Images.Count )
+								if(exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex <imageList.Images.Count )
 									return exbi.ImageSelectedIndex;
 							}
 							else if(exbi._state == ItemState.Focus ||exbi._state == ItemState.SelectedFocus)
 							{
-								if(exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < hu.Images.Count )
+								if(exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < imageList.Images.Count )
 									return exbi.ImageFocusIndex;
 							}
-							if(exbi.ImageIndex >=0 && exbi.ImageIndex < hu.Images.Count)
+							if(exbi.ImageIndex >=0 && exbi.ImageIndex < imageList.Images.Count)
 								return exbi.ImageIndex;
-							if(this.je >=0 && this.je < hu.Images.Count)
-								return this.je;
+							if(this.defaultItemImageIndex >=0 && this.defaultItemImageIndex < imageList.Images.Count)
+								return this.defaultItemImageIndex;
 						}
 
 					}
@@ -437,28 +437,28 @@ namespace Janus.Windows.ExplorerBar
                 {
                     try
                     {
-                        if (hu != null)
+                        if (imageList != null)
                         {
                             if (!exbi.Enabled || !Enabled || !exbi.Group.Enabled)
                             {
-                                if (exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < hu.Images.Count)
-                                    return hu.Images[exbi.ImageDisabledIndex];
+                                if (exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < imageList.Images.Count)
+                                    return imageList.Images[exbi.ImageDisabledIndex];
                             }
                             else if (exbi == id)
                             {
-                                if (exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex < hu.Images.Count)
-                                    return hu.Images[exbi.ImageSelectedIndex];
+                                if (exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex < imageList.Images.Count)
+                                    return imageList.Images[exbi.ImageSelectedIndex];
                             }
                             else if (exbi._state == ItemState.Focus || exbi._state == ItemState.SelectedFocus)
                             {
-                                if (exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < hu.Images.Count)
-                                    return hu.Images[exbi.ImageFocusIndex];
+                                if (exbi.ImageFocusIndex >= 0 && exbi.ImageFocusIndex < imageList.Images.Count)
+                                    return imageList.Images[exbi.ImageFocusIndex];
                             }
 
-                            if (exbi.ImageIndex >= 0 && exbi.ImageIndex < hu.Images.Count)
-                                return hu.Images[exbi.ImageIndex];
-                            if (this.je >= 0 && this.je < hu.Images.Count)
-                                return hu.Images[this.je];
+                            if (exbi.ImageIndex >= 0 && exbi.ImageIndex < imageList.Images.Count)
+                                return imageList.Images[exbi.ImageIndex];
+                            if (this.defaultItemImageIndex >= 0 && this.defaultItemImageIndex < imageList.Images.Count)
+                                return imageList.Images[this.defaultItemImageIndex];
                         }
 
                     }
@@ -477,17 +477,17 @@ namespace Janus.Windows.ExplorerBar
 		{
 			get
 			{
-				return jg;
+				return foregroundTheme;
 			}
 			set
 			{
-				// None is refused because jg is what DrawItem puts in place of a None foreground
+				// None is refused because foregroundTheme is what DrawItem puts in place of a None foreground
 				// style. Assigning the current value does nothing and never throws.
-				if(jg != value)
+				if(foregroundTheme != value)
 				{
 					if(value == ForegroundThemeStyle.None)
 						throw new ArgumentException();
-					jg = value;
+					foregroundTheme = value;
 					Invalidate(true);
 				}
 			}
@@ -505,21 +505,21 @@ namespace Janus.Windows.ExplorerBar
             switch (foregroundThemeStlye)
             {
                 case ForegroundThemeStyle.GroupHeader:
-                    this.iy.DibujarTexto(dc, font, txt, visualStyle, false, rectText, stringFormat, selected, shouldRenderThemedText);
+                    this.themeBuilder.DibujarTexto(dc, font, txt, visualStyle, false, rectText, stringFormat, selected, shouldRenderThemedText);
                     break;
                 case ForegroundThemeStyle.SpecialGroupHeader:
-                    this.iy.DibujarTexto(dc, font, txt, visualStyle, true, rectText, stringFormat, selected, shouldRenderThemedText);
+                    this.themeBuilder.DibujarTexto(dc, font, txt, visualStyle, true, rectText, stringFormat, selected, shouldRenderThemedText);
                     break;
                 case ForegroundThemeStyle.Item:
                     if (shouldRenderThemedText)
                     {
                         if (visualStyle == VisualStyle.Office2003)
                         {
-                             _BrushText = new SolidBrush(this.iy.GradientStatusTextColor);
+                             _BrushText = new SolidBrush(this.themeBuilder.GradientStatusTextColor);
                         }
                         else
                         {
-                            _BrushText = this.iy.GetItemColor(selected);
+                            _BrushText = this.themeBuilder.GetItemColor(selected);
                         }
                         if (_BrushText != null)
                         {
@@ -581,17 +581,17 @@ namespace Janus.Windows.ExplorerBar
             switch (themeStyle)
             {
                 case BackgroundThemeStyle.ControlBackground:
-                    ((VisualRenderer)this.iy).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
+                    ((VisualRenderer)this.themeBuilder).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
                     break;
                 case BackgroundThemeStyle.Items:
-                    ((VisualRenderer)this.iy).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
+                    ((VisualRenderer)this.themeBuilder).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
                     break;
                 case BackgroundThemeStyle.GroupHeader:
                 case BackgroundThemeStyle.SpecialGroupHeader:
-                    HeaderRoundCorners hrc = this.hd;
+                    HeaderRoundCorners hrc = this.headerRoundCorners;
                     // Default corners depend on the visual style: left only under Office2003, both
                     // sides otherwise.
-                    if (hd == HeaderRoundCorners.Default)
+                    if (headerRoundCorners == HeaderRoundCorners.Default)
                     {
                         if (visualStyle == VisualStyle.Office2003)
                             hrc = HeaderRoundCorners.Left;
@@ -601,14 +601,14 @@ namespace Janus.Windows.ExplorerBar
 
                     if (themeStyle == BackgroundThemeStyle.SpecialGroupHeader)
                     {
-                        ((VisualRenderer)this.iy).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
+                        ((VisualRenderer)this.themeBuilder).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
                     }
                     else
-                       ((VisualRenderer)this.iy).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
+                       ((VisualRenderer)this.themeBuilder).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
                     break;
                 
                 case BackgroundThemeStyle.GroupHeaderInverted:
-                    ((VisualRenderer)this.iy).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
+                    ((VisualRenderer)this.themeBuilder).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
                     break;
             }
         }
@@ -617,7 +617,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			Rectangle rctImage= Rectangle.Empty;
 			StringFormat stringFormat = new StringFormat();
-			if(ic)
+			if(useMnemonic)
 				stringFormat.HotkeyPrefix = HotkeyPrefix.Show;
 			
             // Keeps 1 px clear on each side of the item. Text starts 2 px further in, plus the
@@ -637,7 +637,7 @@ namespace Janus.Windows.ExplorerBar
 			}
 
 			int iw=0;
-			int ih=0;
+			int hoverGroupFormatStyle=0;
 			Size size = Size.Empty;
             
 
@@ -666,9 +666,9 @@ namespace Janus.Windows.ExplorerBar
 					size = CalculateItemImageSize(exbi);
 					
 					
-					// iw holds the image height and ih its width.
+					// iw holds the image height and hoverGroupFormatStyle its width.
 					iw = size.Height;
-					ih = size.Width;
+					hoverGroupFormatStyle = size.Width;
 					int actualIPos = 0;
 					// The image is centred vertically when the row is taller than it, otherwise
 					// bottom-aligned 2 px above the row bottom. Example: row top 100, height 24,
@@ -686,7 +686,7 @@ namespace Janus.Windows.ExplorerBar
                     {
                         // A near image sits 5 px in after the indent. Near text then starts 4 px
                         // right of it and gives up the image width plus 9 px.
-                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, ih, iw);
+                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, hoverGroupFormatStyle, iw);
                         if (actualTextAlign == Alignment.Near)
 						{
 							rectText.X = rctImage.Right + 4;
@@ -699,7 +699,7 @@ namespace Janus.Windows.ExplorerBar
                     {
                         // A far image sits 5 px from the right edge. Only far-aligned text gives
                         // up room for it.
-                        rctImage = new Rectangle(rect.Right - ih - 5, actualIPos, ih, iw);
+                        rctImage = new Rectangle(rect.Right - hoverGroupFormatStyle - 5, actualIPos, hoverGroupFormatStyle, iw);
                         if (actualTextAlign == Alignment.Far)
                         {
                             rectText.Width -= rctImage.Width + 9;
@@ -707,8 +707,8 @@ namespace Janus.Windows.ExplorerBar
                     }
                     else
                     {
-                        int xCent = rect.Left + exbi.Indent + (rect.Width - ih) / 2;
-                        rctImage = new Rectangle(xCent, actualIPos, ih, iw);
+                        int xCent = rect.Left + exbi.Indent + (rect.Width - hoverGroupFormatStyle) / 2;
+                        rctImage = new Rectangle(xCent, actualIPos, hoverGroupFormatStyle, iw);
 
                     }
 					xImgPos = rctImage.Left;
@@ -716,13 +716,13 @@ namespace Janus.Windows.ExplorerBar
 				}
 				if (enabled)
 				{
-					// Hover style is ig over stl. Themed item text is underlined on hover when the
+					// Hover style is hoverItemFormatStyle over stl. Themed item text is underlined on hover when the
 					// hover area is not Office2003 and the style explicitly has no underline.
 					if (exbi._state == ItemState.Focus)
 					{
-						itemStyle = stl.Extend(ig);
+						itemStyle = stl.Extend(hoverItemFormatStyle);
 						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
-							itemStyle.ForegroundThemeStyle = jg;
+							itemStyle.ForegroundThemeStyle = foregroundTheme;
 						if (themeArea && itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.Item && this.GetVisualStyle(ExplorerArea.HoverItem) != VisualStyle.Office2003 && itemStyle.FontUnderline == TriState.False)
 						{
 							itemStyle.FontUnderline = TriState.True;
@@ -733,18 +733,18 @@ namespace Janus.Windows.ExplorerBar
 					// hover style instead of layering on it.
 					if((ie && id == exbi) || (ia == exbi && exbi._state == ItemState.Focus))
 					{
-						itemStyle = stl.Extend(hz);
+						itemStyle = stl.Extend(selectedItemFormatStyle);
 						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
-							itemStyle.ForegroundThemeStyle = jg;
+							itemStyle.ForegroundThemeStyle = foregroundTheme;
 						fcs = true;
 					}
 				}
 			}
 		
 	
-			// A style with no foreground theme falls back to jg.
+			// A style with no foreground theme falls back to foregroundTheme.
 			if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
-				itemStyle.ForegroundThemeStyle = jg;
+				itemStyle.ForegroundThemeStyle = foregroundTheme;
 
 			if(!themeArea)
 			{
@@ -795,12 +795,12 @@ namespace Janus.Windows.ExplorerBar
 			{
                 if (enabled)
                 {
-                    // Enabled list images are drawn by hu at the target size; images the item owns
+                    // Enabled list images are drawn by imageList at the target size; images the item owns
                     // are drawn directly.
                     int sIndex = SelectImageIndexListLarge(exbi);
-                    if (sIndex >= 0 && hu != null && sIndex < hu.Images.Count)
+                    if (sIndex >= 0 && imageList != null && sIndex < imageList.Images.Count)
                     {
-                        this.hu.Draw(dc, rctImage.X, rctImage.Y, rctImage.Width, rctImage.Height, sIndex);
+                        this.imageList.Draw(dc, rctImage.X, rctImage.Y, rctImage.Width, rctImage.Height, sIndex);
                     }
                     else
                         dc.DrawImage(smIm, rctImage);
@@ -947,10 +947,10 @@ namespace Janus.Windows.ExplorerBar
             this.OnDrawExplorerBarArea(e);
         }
 		/// <summary>
-		/// Builds the effective style for an area. Headers: StyleSheet, then hx or hw, then the
-		/// group's FormatStyle. ii or ih goes on top when the group is focused and both it and the
-		/// control are enabled. Items: StyleSheet, hy, the group's ItemsFormatStyle, the item's
-		/// FormatStyle, then ig when focused and enabled. o must be an ExplorerBarItem for Items
+		/// Builds the effective style for an area. Headers: StyleSheet, then specialGroupsFormatStyle or groupsFormatStyle, then the
+		/// group's FormatStyle. hoverSpecialGroupFormatStyle or hoverGroupFormatStyle goes on top when the group is focused and both it and the
+		/// control are enabled. Items: StyleSheet, itemsFormatStyle, the group's ItemsFormatStyle, the item's
+		/// FormatStyle, then hoverItemFormatStyle when focused and enabled. o must be an ExplorerBarItem for Items
 		/// and an ExplorerBarGroup for any other area, or the cast throws.
 		/// </summary>
 		private ExplorerBarFormatStyle GetRenderStyle(ExplorerArea ss, object o)
@@ -963,11 +963,11 @@ namespace Janus.Windows.ExplorerBar
                 ExplorerBarFormatStyle _specialFstyle2 = null;
 				if(grp.SpecialGroup)
 				{
-					_specialFstyle2 = fsLocal.Extend(hx);
+					_specialFstyle2 = fsLocal.Extend(specialGroupsFormatStyle);
 				}
 				else
 				{
-					_specialFstyle2 = fsLocal.Extend(hw); 
+					_specialFstyle2 = fsLocal.Extend(groupsFormatStyle); 
 				}
 
 				ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(grp.FormatStyle);
@@ -979,11 +979,11 @@ namespace Janus.Windows.ExplorerBar
 					{
 						if(grp.SpecialGroup)
 						{
-							grpFstyle = grpFstyle.Extend(ii);
+							grpFstyle = grpFstyle.Extend(hoverSpecialGroupFormatStyle);
 						}
 						else
 						{
-							grpFstyle = grpFstyle.Extend(ih);
+							grpFstyle = grpFstyle.Extend(hoverGroupFormatStyle);
 						}
 					}
 				}
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.ExplorerBar
 					parentGroup = (ExplorerBarGroup)o;
 				}
 
-				ExplorerBarFormatStyle itemStyle = fsLocal.Extend(hy);
+				ExplorerBarFormatStyle itemStyle = fsLocal.Extend(itemsFormatStyle);
 				itemStyle = itemStyle.Extend(parentGroup.ItemsFormatStyle);
                 if (ss == ExplorerArea.Items)
 				{
@@ -1016,7 +1016,7 @@ namespace Janus.Windows.ExplorerBar
 					{
 						if(focused)
 						{
-							itemStyle2 = itemStyle2.Extend(ig);							
+							itemStyle2 = itemStyle2.Extend(hoverItemFormatStyle);							
 						}
 					}
 					return itemStyle2;
@@ -1175,11 +1175,11 @@ namespace Janus.Windows.ExplorerBar
 					ExplorerBarFormatStyle _specialFstyle2 = null;
 					if(group.SpecialGroup)
 					{
-						_specialFstyle2 = render.Extend(hx);
+						_specialFstyle2 = render.Extend(specialGroupsFormatStyle);
 					}
 					else
 					{
-						_specialFstyle2 = render.Extend(hw);
+						_specialFstyle2 = render.Extend(groupsFormatStyle);
 					}
 					ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(group.FormatStyle);
 					// This header style leaves out the focus layer that GetRenderStyle adds.
@@ -1189,7 +1189,7 @@ namespace Janus.Windows.ExplorerBar
 				}
 				else
 				{			
-					ExplorerBarFormatStyle itemStyle = render.Extend(hy);
+					ExplorerBarFormatStyle itemStyle = render.Extend(itemsFormatStyle);
 					itemStyle = itemStyle.Extend(group.ItemsFormatStyle);
                     if (area == ExplorerArea.Items)
                     {
@@ -1199,13 +1199,13 @@ namespace Janus.Windows.ExplorerBar
                         }
                         else
                         {
-                            // iy is created on first use here as well, since the themed brush
+                            // themeBuilder is created on first use here as well, since the themed brush
                             // below needs it.
-                            if (this.iy == null)
+                            if (this.themeBuilder == null)
                             {
-                                this.iy = new VisualRenderer(this.hk.Images[0], this.hk.Images[1], this.hk.Images[2]);
+                                this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
                             }
-                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), this.iy.GetControlBackgroundBrush(), group.CalcClientRectangle());
+                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), this.themeBuilder.GetControlBackgroundBrush(), group.CalcClientRectangle());
                         }
                         group.WatermarkImage.RenderWatermarkImage(dc, group.CalcClientRectangle());
                     }

@@ -103,7 +103,7 @@ namespace Janus.Windows.ExplorerBar
             Rectangle bounds, bool isGroup)
         {
             if (jk == null)
-                jk = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, jw, alphaMode);
+                jk = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, alpha, alphaMode);
             if (jk != null)
                 graphics.DrawString(text, font, jk, bounds, format);
         }
@@ -116,8 +116,8 @@ namespace Janus.Windows.ExplorerBar
         [Description("Gets or sets a value specifying which area of a ExplorerBar control needs to be drawn manually.")]
         public OwnerDrawnArea OwnerDrawnArea
         {
-            get { return ji; }
-            set { ji = value; }
+            get { return areaOwnDraw; }
+            set { areaOwnDraw = value; }
         }
 
         [DefaultValue(ThemedArea.All)]
@@ -126,13 +126,13 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifies which parts of the ExplorerBar will be drawn using Windows XP Visual Styles.")]
         public ThemedArea ThemedAreas
         {
-            get { return jj; }
+            get { return areaThemed; }
             set
             {
-                if (jj != value)
+                if (areaThemed != value)
                 {
-                    jj = value;
-                    if ((jj & ThemedArea.ScrollBar) != 0)
+                    areaThemed = value;
+                    if ((areaThemed & ThemedArea.ScrollBar) != 0)
                         ScrollBarStyle.Enabled = true;
                     else
                         ScrollBarStyle.Enabled = false;
@@ -142,12 +142,12 @@ namespace Janus.Windows.ExplorerBar
         }
         private bool UsingXPTheme
         {
-            get { return jl; }
+            get { return enableWindowsThemes; }
             set
             {
-                if (jl != value)
+                if (enableWindowsThemes != value)
                 {
-                    jl = value;
+                    enableWindowsThemes = value;
                     UpdateLayout();
                 }
             }
@@ -157,30 +157,30 @@ namespace Janus.Windows.ExplorerBar
             ExplorerBarFormatStyle StylePrev = GetControlStyle();
 
             UpdateTheme();
-            if (iy == null && jl)
+            if (themeBuilder == null && enableWindowsThemes)
             {
-                iy = new ExplorerBarThemedObjectsCollection(hk.Images[0],
-                  hk.Images[1],
-                  hk.Images[2]);
+                themeBuilder = new ExplorerBarThemedObjectsCollection(themeImages.Images[0],
+                  themeImages.Images[1],
+                  themeImages.Images[2]);
             }
 
             Region OriginalClip = e.Graphics.Clip;
 
-            hh = ClientRectangle;
+            innerBounds = ClientRectangle;
 
             bool ownerDrawn = false;
 
             if (IsOwnerDrawnArea(OwnerDrawnArea.Background))
             {
-                DrawExplorerBarAreaEventArgs de = new DrawExplorerBarAreaEventArgs(e.Graphics, this, ExplorerBarArea.Background, hh, null);
+                DrawExplorerBarAreaEventArgs de = new DrawExplorerBarAreaEventArgs(e.Graphics, this, ExplorerBarArea.Background, innerBounds, null);
                 OnDrawExplorerBarArea(de);
                 ownerDrawn = de.Handled;
             }
 
             if (!ownerDrawn)
-                DrawBackground(e.Graphics, hh, e.ClipRectangle, true);
+                DrawBackground(e.Graphics, innerBounds, e.ClipRectangle, true);
 
-            Region clientAreaRegion = new Region(hh);
+            Region clientAreaRegion = new Region(innerBounds);
             //Update the graphics surface to reflect any changes
             e.Graphics.Clip = clientAreaRegion;
 
@@ -194,10 +194,10 @@ namespace Janus.Windows.ExplorerBar
 
             StylePrev.ReleaseBrushes();
 
-            if (iy != null)
+            if (themeBuilder != null)
             {
-                iy.ReleaseStyleObjects();
-                iy = null;
+                themeBuilder.ReleaseStyleObjects();
+                themeBuilder = null;
             }
 
             base.OnPaint(e);
@@ -213,37 +213,37 @@ namespace Janus.Windows.ExplorerBar
             {
                 //Draw border
                 Color color = BackColor;
-                hh = GraphicsHelper.GetOffice2007Border(graphics, color, hm, ClientRectangle, GetEffectiveBorderStyle());
+                innerBounds = GraphicsHelper.GetOffice2007Border(graphics, color, hm, ClientRectangle, GetEffectiveBorderStyle());
                 return;
             }
-            if (iy == null)
-                iy = new ExplorerBarThemedObjectsCollection(hk.Images[0],
-                  hk.Images[1],
-                  hk.Images[2]);
+            if (themeBuilder == null)
+                themeBuilder = new ExplorerBarThemedObjectsCollection(themeImages.Images[0],
+                  themeImages.Images[1],
+                  themeImages.Images[2]);
 
             if (VisualStyleAreas.BorderStyle == VisualStyle.Office2003
                 || (VisualStyleAreas.BorderStyle == VisualStyle.Default
                 && this.VisualStyle == VisualStyle.Office2003))
             {
-                Pen penBorder = new Pen(iy.InnerBorder);
-                hh =
+                Pen penBorder = new Pen(themeBuilder.InnerBorder);
+                innerBounds =
                             GraphicsHelper.DrawRectangle(graphics, penBorder, ClientRectangle);
                 penBorder.Dispose();
                 penBorder = null;
                 return;
             }
             //draw border
-            hh =
-                GraphicsHelper.DrawRectangle(graphics, iy.DropDownPen, ClientRectangle);
+            innerBounds =
+                GraphicsHelper.DrawRectangle(graphics, themeBuilder.DropDownPen, ClientRectangle);
 
             //Draw the control's ClientRectangle highlight
-            hh =
-                GraphicsHelper.DrawRectangle(graphics, SystemPens.ControlLightLight, hh);
+            innerBounds =
+                GraphicsHelper.DrawRectangle(graphics, SystemPens.ControlLightLight, innerBounds);
         }
 
         private void UpdateTheme()
         {
-            if (jj != ThemedArea.None && ExplorerBarThemedObjectsCollection.IsVisualStylesSupported(this.VisualStyle == VisualStyle.Office2003))
+            if (areaThemed != ThemedArea.None && ExplorerBarThemedObjectsCollection.IsVisualStylesSupported(this.VisualStyle == VisualStyle.Office2003))
             {
                 UsingXPTheme = true;
                 return;
@@ -263,7 +263,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 GroupEventArgs ge = new GroupEventArgs(group);
                 group.SetExpanded(expand);
-                if (jd != Effect.None && !DesignMode && !ip && !iz)
+                if (effect != Effect.None && !DesignMode && !ip && !iz)
                 {
                     if (group.Items.Count > 0)
                         AnimateGroup(group);
@@ -279,9 +279,9 @@ namespace Janus.Windows.ExplorerBar
 
         private ExplorerBarItem GetItem(int x, int y)
         {
-            if (hj.Count > 0)
+            if (groups.Count > 0)
             {
-                foreach (ExplorerBarGroup group in hj)
+                foreach (ExplorerBarGroup group in groups)
                 {
                     if (group.Visible)
                     {
@@ -332,11 +332,11 @@ namespace Janus.Windows.ExplorerBar
 
                 if (jm)
                 {
-                    if (jn.InnerAreaBounds.Contains(e.X, e.Y))
+                    if (hoveringGroup.InnerAreaBounds.Contains(e.X, e.Y))
                     {
                         //If the inner area of the group is clicked, raise the group close
                         //cancelable events, and if Cancel = false then close the group as well
-                        eGroup = jn;
+                        eGroup = hoveringGroup;
                         ge = new GroupCancelEventArgs(eGroup);
                         OnGroupClosing(ge);
                         if (!ge.Cancel)
@@ -364,7 +364,7 @@ namespace Janus.Windows.ExplorerBar
                         eGroup.Expanded = !(eGroup.Expanded);
                         Invalidate(eGroup.FullRectangle);
                     }
-                    if (jn != null)
+                    if (hoveringGroup != null)
                         HotGroup.SetItemState(ItemState.Focus);
                 }
             }
@@ -435,7 +435,7 @@ namespace Janus.Windows.ExplorerBar
         private ExplorerBarFormatStyle GetGroupStyle(ExplorerBarGroup group)
         {
             ExplorerBarFormatStyle style = GetControlStyle();
-            ExplorerBarFormatStyle mergedStyle = style.Combine(hw);
+            ExplorerBarFormatStyle mergedStyle = style.Combine(groupsFormatStyle);
             ExplorerBarFormatStyle newStyle = mergedStyle.Combine(group.FormatStyle);
             if (mergedStyle != newStyle)
                 mergedStyle.ReleaseBrushes();
@@ -447,45 +447,45 @@ namespace Janus.Windows.ExplorerBar
 
         private ExplorerBarGroup HotGroup
         {
-            get { return jn; }
+            get { return hoveringGroup; }
         }
         private void SetHotGroup(ExplorerBarGroup nHotGroup)
         {
-            if (jn != nHotGroup)
+            if (hoveringGroup != nHotGroup)
             {
                 Rectangle rcBounds = Rectangle.Empty;
-                if (jn != null)
+                if (hoveringGroup != null)
                 {
                     HotGroup.SelectItem(false);
-                    jn.IsItemActive = false;
-                    jn.SetItemState(ItemState.Normal);
-                    rcBounds = jn.FullRectangle;
+                    hoveringGroup.IsItemActive = false;
+                    hoveringGroup.SetItemState(ItemState.Normal);
+                    rcBounds = hoveringGroup.FullRectangle;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
                 }
 
-                jn = nHotGroup;
+                hoveringGroup = nHotGroup;
 
-                if (jn != null)
+                if (hoveringGroup != null)
                 {
-                    if (jn.ItemState != ItemState.Selected
-                        && jn.ItemState != ItemState.SelectedFocus
-                        && !jn.IsItemActive)
-                        jn.SetItemState(ItemState.Focus);
-                    rcBounds = jn.FullRectangle;
+                    if (hoveringGroup.ItemState != ItemState.Selected
+                        && hoveringGroup.ItemState != ItemState.SelectedFocus
+                        && !hoveringGroup.IsItemActive)
+                        hoveringGroup.SetItemState(ItemState.Focus);
+                    rcBounds = hoveringGroup.FullRectangle;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
                 }
             }
             else
-                if (jn != null && jn.ItemState != ItemState.SelectedFocus)
+                if (hoveringGroup != null && hoveringGroup.ItemState != ItemState.SelectedFocus)
                 {
                     if (nHotGroup.IsItemActive || jm)
-                        jn.SetItemState(ItemState.Normal);
+                        hoveringGroup.SetItemState(ItemState.Normal);
                     else
                     {
-                        jn.SetItemState(ItemState.Focus);
-                        Rectangle rcBounds = jn.FullRectangle;
+                        hoveringGroup.SetItemState(ItemState.Focus);
+                        Rectangle rcBounds = hoveringGroup.FullRectangle;
                         rcBounds.Inflate(1, 1);
                         Invalidate(rcBounds);
                     }
@@ -540,25 +540,25 @@ namespace Janus.Windows.ExplorerBar
 
         private ExplorerBarItem HotItem
         {
-            get { return jq; }
+            get { return hoveringItem; }
         }
         private void SetHotItem(ExplorerBarItem nHotItem)
         {
-            if (nHotItem != jq)
+            if (nHotItem != hoveringItem)
             {
-                if (jq != null)
+                if (hoveringItem != null)
                 {
-                    jq.itemState = ItemState.Normal;
-                    Invalidate(jq.Bounds);
+                    hoveringItem.itemState = ItemState.Normal;
+                    Invalidate(hoveringItem.Bounds);
                 }
 
-                jq = nHotItem;
-                if (jq != null)
+                hoveringItem = nHotItem;
+                if (hoveringItem != null)
                 {
-                    if (jq.itemState != ItemState.SelectedFocus)
-                        jq.itemState = ItemState.Focus;
+                    if (hoveringItem.itemState != ItemState.SelectedFocus)
+                        hoveringItem.itemState = ItemState.Focus;
 
-                    Invalidate(jq.Bounds);
+                    Invalidate(hoveringItem.Bounds);
                 }
 
             }
@@ -662,14 +662,14 @@ namespace Janus.Windows.ExplorerBar
         [Description("Indicates whether a ToolTip is shown when the mouse passes over a group or item.")]
         public bool ShowToolTips
         {
-            get { return js; }
-            set { js = value; }
+            get { return enableToolTips; }
+            set { enableToolTips = value; }
         }
         private void CreateTip(string text)
         {
             if (InnerContainer == null || InnerContainer.ContainsFocus)
             {
-                if (js)
+                if (enableToolTips)
                 {
                     if (jt != null)
                     {
@@ -709,11 +709,11 @@ namespace Janus.Windows.ExplorerBar
         }
         public HitTest HitTest(Point pt)
         {
-            if (gs.Bounds.Contains(pt) && gs.Visible)
+            if (scrollBar.Bounds.Contains(pt) && scrollBar.Visible)
                 return Janus.Windows.ExplorerBar.HitTest.ScrollBar;
 
             HitTest hitTest;
-            foreach (ExplorerBarGroup group in hj)
+            foreach (ExplorerBarGroup group in groups)
             {
                 if (group.FullRectangle.Contains(pt))
                     hitTest = Janus.Windows.ExplorerBar.HitTest.ExplorerBarGroup;
@@ -804,7 +804,7 @@ namespace Janus.Windows.ExplorerBar
 
         private ExplorerBarGroup GetGroup(int x, int y)
         {
-            foreach (ExplorerBarGroup group in hj)
+            foreach (ExplorerBarGroup group in groups)
             {
                 if (group.Visible &&
                     group.FullRectangle.Contains(x, y))
@@ -819,14 +819,14 @@ namespace Janus.Windows.ExplorerBar
         [Description("Gets or sets a value specifying the level of alpha (transparency) used to draw the objects in the " + nameof(ExplorerBar) + " control.")]
         public int Alpha
         {
-            get { return jw; }
+            get { return alpha; }
             set
             {
                 if (value < -1 || value > 255)
                     throw new ArgumentOutOfRangeException();
-                if (value != jw)
+                if (value != alpha)
                 {
-                    jw = value;
+                    alpha = value;
                     Invalidate(true);
                 }
             }
@@ -836,7 +836,7 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifies the level of alpha to use in the " + nameof(ExplorerBar) + " control.")]
         public AlphaMode AlphaMode
         {
-            get { return jx; }
+            get { return alphaMode; }
             set
             {
                 if (!Enum.IsDefined(typeof(AlphaMode), value))
@@ -845,9 +845,9 @@ namespace Janus.Windows.ExplorerBar
                 if (value == AlphaMode.Empty)
                     throw new ArgumentException();
 
-                if (jx != value)
+                if (alphaMode != value)
                 {
-                    jx = value;
+                    alphaMode = value;
                     Invalidate(true);
                 }
             }
@@ -857,7 +857,7 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifies the level of alpha (transparency) to use in the background.")]
         public AlphaMode BackColorAlphaMode
         {
-            get { return jy; }
+            get { return backColorAlphaMode; }
             set
             {
                 if (!Enum.IsDefined(typeof(AlphaMode), value))
@@ -865,7 +865,7 @@ namespace Janus.Windows.ExplorerBar
 
                 if (value != BackColorAlphaMode)
                 {
-                    jy = value;
+                    backColorAlphaMode = value;
                     Invalidate(true);
                 }
             }
@@ -875,15 +875,15 @@ namespace Janus.Windows.ExplorerBar
         [Description("Specifyies the level of alpha (transparency) to use in the foreground.")]
         public AlphaMode ForeColorAlphaMode
         {
-            get { return jz; }
+            get { return foreColorAlphaMode; }
             set
             {
                 if (!Enum.IsDefined(typeof(AlphaMode), value))
                     throw new InvalidEnumArgumentException();
 
-                if (jz != value)
+                if (foreColorAlphaMode != value)
                 {
-                    jz = value;
+                    foreColorAlphaMode = value;
                     Invalidate(true);
                 }
 
@@ -894,13 +894,13 @@ namespace Janus.Windows.ExplorerBar
         {
             if (BackColorAlphaMode != AlphaMode.Empty)
                 return BackColorAlphaMode;
-            return jx;
+            return alphaMode;
         }
         private AlphaMode GetForeColorAlphaMode()
         {
-            if (jz != AlphaMode.Empty)
-                return jz;
-            return jx;
+            if (foreColorAlphaMode != AlphaMode.Empty)
+                return foreColorAlphaMode;
+            return alphaMode;
         }
         #region Event Defintions
 

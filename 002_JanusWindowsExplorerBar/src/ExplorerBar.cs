@@ -59,8 +59,6 @@ namespace Janus.Windows.ExplorerBar
 		private ImageDrawMode imageDrawMode = ImageDrawMode.Stretched;
 		private Size imageSize = Size.Empty;
 		private BorderStyle borderStyle;
-		private ExplorerBarGroupCollection items;
-		private ImageList defaultImageList;
 		private ImageList imageList;
 		private ExplorerBarFormatStyle backgroundFormatStyle = null;
 		private ExplorerBarFormatStyle groupsFormatStyle;
@@ -159,9 +157,9 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// Each bitmap is loaded from a manifest resource named relative to ExplorerBar's
 			// namespace. A missing resource throws ArgumentException, which aborts construction.
-			defaultImageList.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage1"));
-			defaultImageList.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage2"));
-			defaultImageList.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage3"));
+			themeImages.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage1"));
+			themeImages.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage2"));
+			themeImages.Images.Add(new Bitmap(typeof(ExplorerBar), "DefaultImage3"));
 		}
 		#endregion		
 		#region Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport Members
@@ -691,8 +689,8 @@ namespace Janus.Windows.ExplorerBar
 			if (ForeColorAlphaMode != AlphaMode.Empty)
 				layoutWriter.AddValue("ForeColorAlphaMode", foreColorAlphaMode);
 
-			if (items.Count > 0)
-				layoutWriter.AddValue("Groups", items);
+			if (groups.Count > 0)
+				layoutWriter.AddValue("Groups", groups);
 			if (itemNormalSpacing != 10)
 				layoutWriter.AddValue("GripHeight", itemNormalSpacing);
 			if (imageSize != Size.Empty)

@@ -17,7 +17,7 @@ namespace Janus.Windows.ExplorerBar.Internal
 		public ThemeButtonRenderer()
 		{
 			// The handle stays open for the life of this object until CloseTheme is called.
-			themeHandle = JNSM.a(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
+			themeHandle = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
         }
         
         /// <summary>
@@ -40,7 +40,7 @@ namespace Janus.Windows.ExplorerBar.Internal
             {
                 // The handle is passed by reference; IsThemeOpen relies on it becoming zero after
                 // closing.
-                JNSM.a(ref themeHandle);
+                JNSM.CloseThemeData(ref themeHandle);
             }
         }
         
@@ -57,8 +57,8 @@ namespace Janus.Windows.ExplorerBar.Internal
 			// until the handle is released.
 			IntPtr prGraphics = g.GetHdc();
 
-			JNSM.ac rect = JNSM.ac.a(ArrowRect);
-			JNSM.a(themeHandle, prGraphics, iPartId, iStateId, rect, rect);
+			JNSM.RC rect = JNSM.RC.FromRectangle(ArrowRect);
+			JNSM.DrawThemeBackground(themeHandle, prGraphics, iPartId, iStateId, rect, rect);
 			// Releasing the device context needs unmanaged code permission, asserted only around
 			// that call and always reverted.
 			SecurityPermission permission = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
