@@ -316,7 +316,7 @@ namespace Janus.Windows.GridEX
             get => current;
             set
             {
-                if (value < 0 || value >= rows.Count) return;
+                if (value < 0 || value >= rows.Count || (value == current && selected.Count == 1 && selected.Contains(value))) return;
                 current = value;
                 selected.Clear(); selected.Add(value);
                 PushSelection();
@@ -453,7 +453,7 @@ namespace Janus.Windows.GridEX
             if (view.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn)
                 e.Value = value is bool b ? b : !(value == null || value is DBNull) && Convert.ToBoolean(value);
             else if (view.Columns[e.ColumnIndex] is DataGridViewButtonColumn && col.ButtonText.Length > 0) e.Value = col.ButtonText;
-            else e.Value = col.FormatValue(value);
+            else e.Value = cell.Text;
         }
 
         private void View_CellValuePushed(object sender, DataGridViewCellValueEventArgs e)

@@ -4,6 +4,7 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
+using System.Data;
 using System.Drawing;
 
 namespace Janus.Windows.GridEX
@@ -60,7 +61,10 @@ namespace Janus.Windows.GridEX
                 var t = Nullable.GetUnderlyingType(prop.PropertyType) ?? prop.PropertyType;
                 if (t != typeof(object)) v = Convert.ChangeType(v, t);
             }
+            // A value written outside a BeginEdit/EndEdit of the caller's is committed at once.
+            bool editing = DataRow is DataRowView drv && drv.IsEdit;
             prop.SetValue(DataRow, v);
+            if (!editing && DataRow is DataRowView done) done.EndEdit();
             grid.Invalidate(true);
         }
     }
@@ -71,8 +75,9 @@ namespace Janus.Windows.GridEX
         public GridEXRow Row { get; }
         public GridEXColumn Column { get; }
         public object Value { get => Row.GetValue(Column); set => Row.SetValue(Column, value); }
-        /// <summary>The value as the grid shows it (value list text, format string).</summary>
-        public string Text => Column.FormatValue(Value);
+        private string text;
+        /// <summary>The value as the grid shows it (value list text, format string), unless a text was set to show instead.</summary>
+        public string Text { get => text ?? Column.FormatValue(Value); set => text = value; }
         public Image Image { get; set; }
         public GridEXFormatStyle FormatStyle { get; set; }
         public string ToolTipText { get; set; } = "";

@@ -156,11 +156,9 @@ namespace Janus.Windows.GridEX.EditControls
             get => value;
             set
             {
-                int index = DropDownList.PositionOfValue(value);
                 bool changed = !Equals(this.value, value);
                 this.value = value;
-                filling = true;
-                try { SelectedIndex = index < Items.Count ? index : -1; } finally { filling = false; }
+                FillItems();
                 if (changed) ValueChanged?.Invoke(this, EventArgs.Empty);
             }
         }
@@ -175,6 +173,13 @@ namespace Janus.Windows.GridEX.EditControls
                 SelectedIndex = Math.Min(DropDownList.PositionOfValue(value), Items.Count - 1);
             }
             finally { filling = false; }
+        }
+
+        /// <summary>The list is read again when it opens: the drop-down's members may have been set on it directly.</summary>
+        protected override void OnDropDown(EventArgs e)
+        {
+            FillItems();
+            base.OnDropDown(e);
         }
 
         protected override void OnSelectedIndexChanged(EventArgs e)

@@ -155,3 +155,23 @@ public class GridEXTests
         Assert.Equal(0m, box.Value);
     }
 }
+
+public class MultiColumnComboTests
+{
+    [Fact]
+    public void ValueChoosesTheRowHoldingItAndShowsItsDisplayMember()
+    {
+        var t = new DataTable();
+        t.Columns.Add("Display");
+        t.Columns.Add("Value", typeof(int));
+        t.Rows.Add("One", 1);
+        t.Rows.Add("Two", 2);
+        var combo = new MultiColumnCombo { DataSource = t };
+        combo.DropDownList.DisplayMember = "Display";
+        combo.DropDownList.ValueMember = "Value";
+        combo.Value = 2;
+        Assert.Equal("Two", combo.Text);
+        combo.SelectedIndex = 0;
+        Assert.Equal(1, combo.Value);
+    }
+}
