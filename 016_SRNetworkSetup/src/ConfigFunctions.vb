@@ -13,7 +13,7 @@ Public Class ConfigFunctions
 #Region "Registry Settings"
        Public Shared Function SRConfigWriteKey(ByVal key As String, ByVal value As String, Optional ByVal keyEncrypted As Boolean = False, Optional ByVal valencrypted As Boolean = False) As Boolean
            Try
-               Dim objRalneTo As New RalneTo
+               Dim objRalneTo As New RalneTo.SRCCrypto
                If keyEncrypted = True Then key = objRalneTo.Encrypt(key)
                If valencrypted = True Then value = objRalneTo.Encrypt(value)
                Return WriteSRConfigSetting(key, value)
@@ -24,7 +24,7 @@ Public Class ConfigFunctions
 
        Public Shared Function SRConfigReadKey(ByVal key As String, Optional ByVal keyEncrypted As Boolean = False, Optional ByVal valencrypted As Boolean = False) As String
            Try
-               Dim objRalneTo As New RalneTo
+               Dim objRalneTo As New RalneTo.SRCCrypto
                If keyEncrypted = True Then key = objRalneTo.Encrypt(key)
                If valencrypted = True Then
                    SRConfigReadKey = objRalneTo.Decrypt(ReadSRConfigSetting(key))

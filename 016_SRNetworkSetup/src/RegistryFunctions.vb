@@ -7,7 +7,7 @@ Public Class RegistryFunctions
 #Region "Registry Settings"
 
        Public Function RegistryWriteKey(ByVal folder As String, ByVal key As String, ByVal value As String, Optional ByVal encrypted As Boolean = False) As Boolean
-           Dim objRalneTo As New RalneTo
+           Dim objRalneTo As New RalneTo.SRCCrypto
            Dim objFolderKey As RegistryKey
            Try
                objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\DrataBex\TalneVio\" & folder, True)
@@ -31,7 +31,7 @@ Public Class RegistryFunctions
            End Try
        End Function
        Public Function RegistryReadKey(ByVal folder As String, ByVal key As String, Optional ByVal encrypted As Boolean = False) As String
-           Dim objRalneTo As New RalneTo
+           Dim objRalneTo As New RalneTo.SRCCrypto
            Dim objFolderKey As RegistryKey
            Try
                objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\DrataBex\TalneVio\" & folder, False)
@@ -66,6 +66,7 @@ Public Class RegistryFunctions
 #End Region
    End Class
 
+#If False Then ' A repeat of RalneTo.SRCCrypto with another key; the callers use SRCCrypto, whose key TalneVio reads SRConfig.xml with.
    Public Class RalneTo
        Implements IDisposable
 
@@ -108,3 +109,4 @@ Public Class RegistryFunctions
            End Try
        End Function
    End Class
+#End If

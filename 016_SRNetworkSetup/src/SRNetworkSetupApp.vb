@@ -48,7 +48,7 @@ Public Class SRNetworkSetupApp
         Dim loc As String
         Dim configfilepath As String
         Dim config As New SRNetworkSetup.ConfigFunctions
-        Dim crypto As New SRNetworkSetup.RalneTo
+        Dim crypto As New RalneTo.SRCCrypto
         Dim io_perm As New System.Security.Permissions.FileIOPermission(Security.Permissions.PermissionState.None)
         Dim s As String
         Dim X As Integer
