@@ -65,8 +65,8 @@ namespace Janus.Windows.ExplorerBar
 				// are read, so anything it does while deserializing already sees it as a member at
 				// its final position.
 				this.List.Add(group);
-				group.collection = this;
-				group.index = index;
+				group.ls = this;
+				group.mc = index;
 				index++;
 				pv.DeserializeObject( group);
 				pv = info["Group" + index];
@@ -118,7 +118,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			if (parent != null)
 			{
-				parent.AddContainerGroup(group);
+				parent.AddContainer(group);
 			}
 		}
 
@@ -129,17 +129,17 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// A group can belong to only one collection at a time; it must be removed from its
 			// current one first.
-			if (group.collection != null)
+			if (group.ls != null)
 				throw new InvalidOperationException();
 			
 			// Groups from the insert point to the end move up by one so each stored index keeps
 			// matching the list position.
 			for (int i = index; i < base.Count; i++)
-				this[i].index++;
-			group.index = index;
+				this[i].mc++;
+			group.mc = index;
 
 			List.Insert(index, group);
-			group.collection = this;
+			group.ls = this;
 
 			SetIndex();
 		}
@@ -147,7 +147,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			if (Owner != null)
 			{
-				Owner.RemoveContainerGroup(group);
+				Owner.AddContainer(group);
 			}
 		}
 		internal void SetIndex()
@@ -179,13 +179,13 @@ namespace Janus.Windows.ExplorerBar
 		/// <param name="group">The <see cref="ExplorerBarGroup"/> to add.</param>
 		public void Add(ExplorerBarGroup group)
 		{
-			if (group.collection != null) 
+			if (group.ls != null) 
 				throw new InvalidOperationException();
 
 			// The new index is the count before adding, so it equals the position the group takes
 			// at the end of the list.
-			group.index = Count;
-			group.collection = this;			
+			group.mc = Count;
+			group.ls = this;			
 
 			this.List.Add(group);
 
@@ -212,9 +212,9 @@ namespace Janus.Windows.ExplorerBar
 			if (List.Contains(group))
 			{
 				// Groups after the removed one move down by one; this runs before the removal,
-				// while group.index still holds the old position.
-				for (int i = group.index+1; i < base.Count; i++)
-					this[i].index--;
+				// while group.mc still holds the old position.
+				for (int i = group.mc+1; i < base.Count; i++)
+					this[i].mc--;
 
 				base.List.Remove(group);
 				// Clearing the Container flag is skipped while RemoveWithoutCheck is emptying the
@@ -222,7 +222,7 @@ namespace Janus.Windows.ExplorerBar
 				if (enableBroadCatSet)
 					group.Container = false;
 
-				group.collection = null;
+				group.ls = null;
 				SetIndex();
 			}
 		}
@@ -265,16 +265,16 @@ namespace Janus.Windows.ExplorerBar
 			}
 			// The two groups trade places: for a group at 3 moved to 1, the group at 1 goes to 3
 			// and all others stay where they are.
-			int oldIndex = group.index;
+			int oldIndex = group.mc;
 			ExplorerBarGroup groupAt = (ExplorerBarGroup)this.List[index];
 
 			List.RemoveAt(index);
 			List.Insert(index, group);
-			group.index = index;
+			group.mc = index;
 
 			this.List.RemoveAt(oldIndex);
 			this.List.Insert(oldIndex, groupAt);
-			groupAt.index = oldIndex;
+			groupAt.mc = oldIndex;
 			SetIndex();
 		}
 		protected override void OnClear()
@@ -283,7 +283,7 @@ namespace Janus.Windows.ExplorerBar
 			{
 				if (enableBroadCatSet)
 					group.Container = false;
-				group.collection = null;
+				group.ls = null;
 			}
 		}
 		/// <summary>

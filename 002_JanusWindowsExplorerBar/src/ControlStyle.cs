@@ -1011,7 +1011,7 @@ namespace Janus.Windows.ExplorerBar
 		[System.Runtime.CompilerServices.SpecialName]
 		internal bool DrawControlAsDisabled()
 		{
-			if (this.GetUseFlatFocusRectangles() && VisualRenderer.rj())
+			if (this.GetUseFlatFocusRectangles() && VisualRenderer.UsesStandardColorScheme())
 				return true;
 			if (this.appearance == ScrollBarAppearance.Flat || this.appearance == ScrollBarAppearance.FlatBorderless || this.appearance == ScrollBarAppearance.PopUp)
 				return true;

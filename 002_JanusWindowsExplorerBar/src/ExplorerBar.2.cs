@@ -290,11 +290,11 @@ namespace Janus.Windows.ExplorerBar
 			// Hidden at first; it is part of the child controls, so it takes space only when
 			// visible.
 			this.scrollBar.Visible = false;
-			this.scrollBar.AddScrollHandler(new EventHandler(this.ScrollBar_Scroll));
-			this.scrollBar.VisibleChanged += this.ScrollBar_VisibleChanged;
-			this.scrollBar.MouseDown += this.ScrollBar_MouseDown;
-			this.scrollBar.MouseMove += this.ScrollBar_MouseMove;
-			this.scrollBar.MouseUp += this.ScrollBar_MouseUp;
+			this.scrollBar.AddScrollHandler(new EventHandler(this.panel_Scroll));
+			this.scrollBar.VisibleChanged += this.scrollDownButtonV1_OnLocationChanged;
+			this.scrollBar.MouseDown += this.Scroller_OnMouseDown;
+			this.scrollBar.MouseMove += this.Scroller_OnMouseMove;
+			this.scrollBar.MouseUp += this.Scroller_OnMouseUp;
 			this.Controls.Add(this.scrollBar);
 		}
 
@@ -382,7 +382,7 @@ namespace Janus.Windows.ExplorerBar
 			ExplorerBarFormatStyle formatStyle = mainStyle.GetEffectiveStyle(group.FormatStyle);
 			// A focused header is measured with the hover style merged in, because that style may
 			// change the font and so the height.
-			if ((group.GetState() & ItemState.Focus) != 0)
+			if ((group.State & ItemState.Focus) != 0)
 				formatStyle = formatStyle.GetEffectiveStyle(this.hoverGroupFormatStyle);
 
 			// Default value.
@@ -843,7 +843,7 @@ namespace Janus.Windows.ExplorerBar
         [Description("Represents the style used to draw the vertical scroll bar.")]
         public ControlStyle ScrollBarStyle
         {
-            get { return this.scrollBar.GetStyle(); }
+            get { return this.scrollBar.Style; }
         }
 
         #endregion

@@ -96,7 +96,7 @@ namespace Janus.Windows.ExplorerBar
                               
                     // The rectangle returned by the border drawing is stored in innerBounds. It is used for
                     // the watermark and by EnsureVisible as the visible bounds.
-                    this.innerBounds = InternalPaint.MyDrawBorder(g, col, this.hm, ClientRectangle, this.BorderStyle);
+                    this.innerBounds = JNSL.DrawBorder(g, col, this.flatBorderColor, ClientRectangle, this.BorderStyle);
 				}
 				else
 				{
@@ -108,12 +108,12 @@ namespace Janus.Windows.ExplorerBar
 					if (this.VisualStyleAreas.BorderStyle == VisualStyle.Office2003 ||
 						(this.VisualStyleAreas.BorderStyle == VisualStyle.Default && this.VisualStyle == VisualStyle.Office2003))
 					{
-						this.innerBounds = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, rect);
+						this.innerBounds = JNSL.DrawBorder(g, SystemPens.ControlLightLight, rect);
 					}
 					else
 					{
-						this.innerBounds = InternalPaint.MyDrawBorder(g,this.themeBuilder.Gradient ,rect);
-						this.innerBounds = InternalPaint.MyDrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
+						this.innerBounds = JNSL.DrawBorder(g,this.themeBuilder.Gradient ,rect);
+						this.innerBounds = JNSL.DrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
 					}
 				}
 			}
@@ -458,20 +458,20 @@ namespace Janus.Windows.ExplorerBar
         }
         private ExplorerBarItem CurrentItem
         {
-            get { return this.ia; }
+            get { return this.currentItem; }
             set
             {
-                this.ia = value;
+                this.currentItem = value;
                 if (value != null)
                     this.Invalidate(value.Bounds);
             }
         }
         private ExplorerBarGroup CurrentGroup
         {
-            get { return this.ib; }
+            get { return this.currentGroup; }
             set
             {
-                this.ib = value;
+                this.currentGroup = value;
                 // One extra pixel on each side of the header is repainted as well.
                 if (value != null)
                     this.Invalidate(Rectangle.Inflate(value.HeaderBounds, 1, 1));
@@ -498,26 +498,26 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         /// <remarks>
         /// If the property KeepSelection is true, the selected item will still appear selected
-        /// even id the user clicks on a different item
+        /// even selectedItem the user clicks on a different item
         /// An item is selected by setting this property.
         /// </remarks>
         [DefaultValue(null)]
         [Browsable(false)]
         public ExplorerBarItem SelectedItem
         {
-            get { return this.id; }
+            get { return this.selectedItem; }
             set
             {
                 // The old item is cleared before the new one is flagged, so this property leaves
                 // at most one item with _Selected set. The whole control is repainted because the
                 // two items can be far apart.
-                if (this.id != value)
+                if (this.selectedItem != value)
                 {
-                    if (this.id != null)
-                        this.id._Selected = false;
-                    this.id = value;
-                    if (this.id != null)
-                        this.id._Selected = true;
+                    if (this.selectedItem != null)
+                        this.selectedItem._Selected = false;
+                    this.selectedItem = value;
+                    if (this.selectedItem != null)
+                        this.selectedItem._Selected = true;
                     Invalidate();
                 }
             }
@@ -532,12 +532,12 @@ namespace Janus.Windows.ExplorerBar
         [Description("Indicates if the ExplorerBarItem appears selected when the user clicks on it.")]
         public bool KeepSelection
         {
-            get { return this.ie; }
+            get { return this.keepSelection; }
             set
             {
-                if (this.ie != value)
+                if (this.keepSelection != value)
                 {
-                    this.ie = value;
+                    this.keepSelection = value;
                     Invalidate();
                 }
             }
@@ -773,7 +773,7 @@ namespace Janus.Windows.ExplorerBar
                     r.Width += dif;
                     // add x difference
                     r.X += dif1;
-                    gr.HeaderBounds = r;
+                    gr.HeaderRectangle = r;
 
                     foreach (ExplorerBarItem it in gr.Items)
                     {
@@ -782,7 +782,7 @@ namespace Janus.Windows.ExplorerBar
                             r = it.Bounds;
                             r.Width += dif;
                             r.X += dif1;
-                            it.Bounds = r;
+                            it.BoundsInternal = r;
                         }
                     }
                     r = gr.HeaderFullBounds;
@@ -804,7 +804,7 @@ namespace Janus.Windows.ExplorerBar
         public void EnsureVisible(ExplorerBarGroup group)
         {
             // Update() processes pending paint messages before any bounds are read.
-            if (!this.ho) this.Update();
+            if (!this.itemsMeasured) this.Update();
 
             // The bottom check uses HeaderFullBounds; when that is empty the header bounds are
             // used instead.
@@ -812,32 +812,32 @@ namespace Janus.Windows.ExplorerBar
             if (rec.IsEmpty) rec = group.HeaderBounds;
 
             // Counts how many 8-pixel scroller steps bring the header top down to innerBounds.Top. Example:
-            // header Y -20 and top 2 go -20, -12, -4, 4, so three steps and iw drops by 3.
-            // ResetLayout then places everything from the new iw.
-            if (group.HeaderBounds.Top < innerBounds.Top && iw > 0)
+            // header Y -20 and top 2 go -20, -12, -4, 4, so three steps and scrollPosition drops by 3.
+            // ResetLayout then places everything from the new scrollPosition.
+            if (group.HeaderBounds.Top < innerBounds.Top && scrollPosition > 0)
             {
                 int t = group.HeaderBounds.Y;
-                int offs = iw;
-                while (t < innerBounds.Top || iw == 0)
+                int offs = scrollPosition;
+                while (t < innerBounds.Top || scrollPosition == 0)
                 {
                     t += 8;
                     offs--;
                 }
-                iw = offs;
+                scrollPosition = offs;
                 this.ResetLayout();
             }
             else if (rec.Bottom > innerBounds.Bottom)
             {
                 // Same counting in the other direction. A bottom of 300 against a visible bottom
-                // of 280 goes 300, 292, 284, 276, so iw grows by 3.
+                // of 280 goes 300, 292, 284, 276, so scrollPosition grows by 3.
                 int bt = rec.Bottom;
-                int offs = iw;
-                while (bt > innerBounds.Bottom || iw == scrollBar.Maximum)
+                int offs = scrollPosition;
+                while (bt > innerBounds.Bottom || scrollPosition == scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;
                 }
-                iw = offs;
+                scrollPosition = offs;
                 this.ResetLayout();
             }
         }
@@ -851,7 +851,7 @@ namespace Janus.Windows.ExplorerBar
         /// </remarks>
         public void EnsureVisible(ExplorerBarItem item)
         {
-            if (!this.ho) this.Update();
+            if (!this.itemsMeasured) this.Update();
             // A collapsed group is expanded first and painted at once, so the item has bounds to
             // measure before scrolling.
             if (item.Group != null)
@@ -861,28 +861,28 @@ namespace Janus.Windows.ExplorerBar
                     Update();
                 }
             // Same 8-pixel step counting as for groups, using the item's own bounds.
-            if (item.Bounds.Y < innerBounds.Top && iw > 0)
+            if (item.Bounds.Y < innerBounds.Top && scrollPosition > 0)
             {
                 int t = item.Bounds.Y;
-                int offs = iw;
-                while (t < innerBounds.Top || iw == 0)
+                int offs = scrollPosition;
+                while (t < innerBounds.Top || scrollPosition == 0)
                 {
                     t += 8;
                     offs--;
                 }
-                iw = offs;
+                scrollPosition = offs;
                 this.ResetLayout();
             }
             else if (item.Bounds.Bottom > innerBounds.Bottom)
             {
                 int bt = item.Bounds.Bottom;
-                int offs = iw;
-                while (bt > innerBounds.Bottom || iw == scrollBar.Maximum)
+                int offs = scrollPosition;
+                while (bt > innerBounds.Bottom || scrollPosition == scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;
                 }
-                iw = offs;
+                scrollPosition = offs;
                 this.ResetLayout();
             }
         }
@@ -945,11 +945,11 @@ namespace Janus.Windows.ExplorerBar
         private void panel_Scroll(object sender, EventArgs e)
         {
             // Each scroller unit is 8 pixels, the same step EnsureVisible counts in. The
-            // difference is taken before iw is overwritten, because iw holds the offset already
-            // applied to the bounds. Example: iw 3 and Value 5 give -16, so every header and item
+            // difference is taken before scrollPosition is overwritten, because scrollPosition holds the offset already
+            // applied to the bounds. Example: scrollPosition 3 and Value 5 give -16, so every header and item
             // moves up 16 pixels.
-            int difference = (iw-scrollBar.Value)*8;
-            iw = scrollBar.Value;
+            int difference = (scrollPosition-scrollBar.Value)*8;
+            scrollPosition = scrollBar.Value;
 
             Rectangle r;
             // Bounds are shifted in place instead of through a full relayout. Items of collapsed
@@ -960,7 +960,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     r = gr.HeaderBounds;
                     r.Y += difference;
-                    gr.HeaderBounds = r;
+                    gr.HeaderRectangle = r;
 
                     foreach (ExplorerBarItem it in gr.Items)
                     {
@@ -968,7 +968,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             r = it.Bounds;
                             r.Y += difference;
-                            it.Bounds = r;
+                            it.BoundsInternal = r;
                         }
                     }
                     r = gr.HeaderFullBounds;
@@ -1007,9 +1007,9 @@ namespace Janus.Windows.ExplorerBar
 				item.ContainerControl=cc;
 				// The new control starts with empty bounds. inside is cleared while Bounds is set
 				// and restored afterwards.
-				cc.inside=false;
+				cc.allowResize=false;
 				cc.Bounds = Rectangle.Empty;
-				cc.inside=true;
+				cc.allowResize=true;
                 // Adding the control to the component container means it is disposed along with
                 // that container's other components.
                 if (this.Container != null)
@@ -1022,10 +1022,10 @@ namespace Janus.Windows.ExplorerBar
 			{
                 // An existing control gets its item and owner bar only if no item has been
                 // recorded yet.
-                if (item.ContainerControl.lastItem == null)
+                if (item.ContainerControl.item == null)
 				{
-					item.ContainerControl.lastItem=item; 
-                    item.ContainerControl.outBar = this;
+					item.ContainerControl.item=item; 
+                    item.ContainerControl.owner = this;
 				}
 			}
 		}
@@ -1041,13 +1041,13 @@ namespace Janus.Windows.ExplorerBar
             ExplorerBarContainerControl cc = sender as ExplorerBarContainerControl;
             if (cc.Item != null)
             {
-                FocusedItem = cc.Item;
+                SetActiveItem(cc.Item);
             }
             else if (cc.Group != null)
             {
-                FocusedGroup = cc.Group;
+                SetActiveGroup(cc.Group);
             }
-            this.hb = true;
+            this.showFocusCues = true;
         }
         /// <summary>
         /// Handles the OnGotFocus event
@@ -1059,18 +1059,18 @@ namespace Janus.Windows.ExplorerBar
             ExplorerBarContainerControl cc = sender as ExplorerBarContainerControl;
             if (cc.Item != null)
             {
-                // FocusedItem is cleared only when the container that received focus belongs to
+                // activeItem is cleared only when the container that received focus belongs to
                 // it.
-                if (cc.Item == this.FocusedItem)
+                if (cc.Item == this.activeItem)
                 {
-                    FocusedItem = null;
+                    SetActiveItem(null);
                 }
             }
             else if (cc.Group != null)
             {
-                if (jp == cc.lastGroup)
+                if (activeGroup == cc.group)
                 {
-                    FocusedGroup = null;
+                    SetActiveGroup(null);
                 }
             }
         }
@@ -1092,9 +1092,9 @@ namespace Janus.Windows.ExplorerBar
             {
                 ExplorerBarContainerControl cc = new ExplorerBarContainerControl(this, group);
                 group.ContainerControl = cc;
-                cc.inside = false;
+                cc.allowResize = false;
                 cc.Bounds = Rectangle.Empty;
-                cc.inside = true;
+                cc.allowResize = true;
                 if (this.Container != null)
                 {
                     this.Container.Add(cc);
@@ -1103,10 +1103,10 @@ namespace Janus.Windows.ExplorerBar
             }
             else
             {
-                if (group.ContainerControl.lastGroup == null)
+                if (group.ContainerControl.group == null)
                 {
-                    group.ContainerControl.lastGroup = group;
-                    group.ContainerControl.outBar = this;
+                    group.ContainerControl.group = group;
+                    group.ContainerControl.owner = this;
                 }
             }
             // Unlike the item overload, every path ends with a relayout, removal included.
@@ -1125,33 +1125,33 @@ namespace Janus.Windows.ExplorerBar
             // expanded, otherwise its header). With includeGroups the search wraps from the last
             // group down to the current one. An item qualifies if it is of type Item or has a
             // container, and is enabled and visible.
-            this.hb = true;
+            this.showFocusCues = true;
             int itemindex = -1;
             ExplorerBarGroup groupindex = null;
-            if (this.jo != null)
+            if (this.activeItem != null)
             {
                 // The embedded container first gets the chance to move focus backward among its
                 // own controls. If it does, the bar focus is left unchanged. HostContainer must be
                 // a ContainerControl for this cast.
-                if (FocusedItem.ContainerControl != null)
+                if (activeItem.ContainerControl != null)
                 {
                     Control back = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
-                    if (FocusedItem.ContainerControl.SelectNextControl(back, false, true, true, false))
+                    if (activeItem.ContainerControl.SelectNextControl(back, false, true, true, false))
                         return false;
                 }
-                groupindex = jo.Group;
+                groupindex = activeItem.Group;
                 // When a header is focused, itemindex stays -1. No items of that group are tried,
                 // and the search goes straight to earlier groups.
-                itemindex = jo.Index - 1;
+                itemindex = activeItem.Index - 1;
             }
-            else if (this.jp != null)
+            else if (this.activeGroup != null)
             {
-                groupindex = this.jp;
+                groupindex = this.activeGroup;
 
-                if (FocusedGroup.ContainerControl != null)
+                if (activeGroup.ContainerControl != null)
                 {
                     Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
-                    if(FocusedGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
+                    if(activeGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
                         return false;
                 }
             }
@@ -1169,20 +1169,20 @@ namespace Janus.Windows.ExplorerBar
                         {
                             if (it.Enabled && it.Visible)
                             {
-                                FocusedItem = it;
+                                SetActiveItem(it);
                                 return true;
                             }
                         }
                     }
                     // The group header is taken only when focus was on one of its items.
-                    if (jp == null)
+                    if (activeGroup == null)
                     {
-                        FocusedGroup = groupindex;
+                        SetActiveGroup(groupindex);
                         this.Focus();
                         return true;
                     }
                 }
-                for (int i = groupindex._Index - 1; i >= 0; i--)
+                for (int i = groupindex.Index - 1; i >= 0; i--)
                 {
                     ExplorerBarGroup gr = this.Groups[i];
                     if (gr.Visible && gr.Enabled)
@@ -1196,13 +1196,13 @@ namespace Janus.Windows.ExplorerBar
                                 {
                                     if (it.Enabled && it.Visible)
                                     {
-                                        FocusedItem = it;
+                                        SetActiveItem(it);
                                         return true;
                                     }
                                 }
                             }
                         }
-                        FocusedGroup = gr;
+                        SetActiveGroup(gr);
                         this.Focus();
                         return true;
                     }
@@ -1223,13 +1223,13 @@ namespace Janus.Windows.ExplorerBar
                                     {
                                         if (it.Enabled && it.Visible)
                                         {
-                                            FocusedItem = it;
+                                            SetActiveItem(it);
                                             return true;
                                         }
                                     }
                                 }
                             }
-                            FocusedGroup = gr;
+                            SetActiveGroup(gr);
                             this.Focus();
                             return true;
                         }
@@ -1251,26 +1251,26 @@ namespace Janus.Windows.ExplorerBar
             // before the current one.
             int itemindex = 0;
             ExplorerBarGroup groupindex = null;
-            this.hb = true;
-            if (this.jo != null)
+            this.showFocusCues = true;
+            if (this.activeItem != null)
             {
-                if (FocusedItem.ContainerControl != null)
+                if (activeItem.ContainerControl != null)
                 {
                     Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
                     // Returns true when the embedded container moved focus among its own controls.
-                    if (FocusedItem.ContainerControl.SelectNextControl(old, true, true, true, false))
+                    if (activeItem.ContainerControl.SelectNextControl(old, true, true, true, false))
                         return true;
                 }
-                groupindex = jo.Group;
-                itemindex = jo.Index + 1;
+                groupindex = activeItem.Group;
+                itemindex = activeItem.Index + 1;
             }
-            else if (this.jp != null)
+            else if (this.activeGroup != null)
             {
-                groupindex = this.jp;
-                if (FocusedGroup.ContainerControl != null)
+                groupindex = this.activeGroup;
+                if (activeGroup.ContainerControl != null)
                 {
                     Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
-                    if (FocusedGroup.ContainerControl.SelectNextControl(old, true, true, true, false)) return true;
+                    if (activeGroup.ContainerControl.SelectNextControl(old, true, true, true, false)) return true;
                 }
             }
             else
@@ -1287,7 +1287,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             if (it.Enabled && it.Visible)
                             {
-                                FocusedItem = it;
+                                SetActiveItem(it);
                                 return true;
                             }
                         }
@@ -1295,12 +1295,12 @@ namespace Janus.Windows.ExplorerBar
                 }
                 // Only the next group's header is taken, never its items; they are reached from
                 // the header on the next press.
-                for (int i = groupindex._Index + 1; i < Groups.Count; i++)
+                for (int i = groupindex.Index + 1; i < Groups.Count; i++)
                 {
                     ExplorerBarGroup gr = this.Groups[i];
                     if (gr.Visible && gr.Enabled)
                     {
-                        FocusedGroup = gr;
+                        SetActiveGroup(gr);
                         this.Focus();
                         return true;
                     }
@@ -1312,7 +1312,7 @@ namespace Janus.Windows.ExplorerBar
                         ExplorerBarGroup gr = this.Groups[i];
                         if (gr.Visible && gr.Enabled)
                         {
-                            FocusedGroup = gr;
+                            SetActiveGroup(gr);
                             this.Focus();
                             return true;
                         }
@@ -1330,7 +1330,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // While a group header is focused, the arrow keys are not input keys. They reach
             // ProcessDialogKey, where Up and Down move focus.
-            if (this.FocusedGroup != null)
+            if (this.activeGroup != null)
             {
                 switch (keyData)
                 {
@@ -1366,17 +1366,17 @@ namespace Janus.Windows.ExplorerBar
                     break;
                 case Keys.Enter:
                 case Keys.Space:
-                    if (this.jo != null)
+                    if (this.activeItem != null)
                     {
-                        ItemEventArgs ee = new ItemEventArgs(this.jo);
+                        ItemEventArgs ee = new ItemEventArgs(this.activeItem);
                         this.OnItemClick(ee);
                     }
-                    if (this.jp != null)
+                    if (this.activeGroup != null)
                     {
-                        if (jp.Expandable && jp.Enabled &&
-                            jp.ShowGroupCaption)
+                        if (activeGroup.Expandable && activeGroup.Enabled &&
+                            activeGroup.ShowGroupCaption)
                         {
-                            jp.Expanded = !jp.Expanded;
+                            activeGroup.Expanded = !activeGroup.Expanded;
                         }
                     }
                     break;
@@ -1437,11 +1437,11 @@ namespace Janus.Windows.ExplorerBar
                     case Keys.Space:
                         // The header is toggled here only when the bar itself has focus and no
                         // item is focused.
-                        if (this.jp != null &&
-                            this.jo == null &&
+                        if (this.activeGroup != null &&
+                            this.activeItem == null &&
                             this.Focused)
                         {
-                            jp.Expanded = !jp.Expanded;
+                            activeGroup.Expanded = !activeGroup.Expanded;
                             return true;
                         }
                         break;

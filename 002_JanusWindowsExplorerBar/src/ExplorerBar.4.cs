@@ -49,7 +49,7 @@ namespace Janus.Windows.ExplorerBar
 
             // Focus changes repaint only when an item is selected, so its drawing reflects the new
             // focus state.
-            this.hb = false;
+            this.showFocusCues = false;
 
             if (this.GetSelectedItem() != null)
             {
@@ -62,7 +62,7 @@ namespace Janus.Windows.ExplorerBar
             // before relayout.
             foreach (ExplorerBarGroup group in groups)
             {
-                group.ItemsArea = Rectangle.Empty;
+                group.HeaderRectangle = Rectangle.Empty;
             }
 
             this.RefreshLayout();
@@ -103,7 +103,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 // Returns the form cached by SetParentHandlers, or looks it up when none is
                 // cached.
-                if (iq == null)
+                if (parentForm == null)
                 {
                     UIPermission uiPerm = new UIPermission(UIPermissionWindow.AllWindows);
                     uiPerm.Assert();
@@ -118,7 +118,7 @@ namespace Janus.Windows.ExplorerBar
                 }
                 else
                 {
-                    return iq;
+                    return parentForm;
                 }
             }
         }
@@ -127,20 +127,20 @@ namespace Janus.Windows.ExplorerBar
         {
             // Re-setting the same form does nothing, so handlers are never attached twice. The old
             // form's handlers come off before the new form is stored.
-            if (this.iq != parentForm)
+            if (this.parentForm != parentForm)
             {
-                if (this.iq != null)
+                if (this.parentForm != null)
                 {
-                    this.iq.Activated -= new EventHandler(parentForm_Activation);
-                    this.iq.Deactivate -= new EventHandler(parentForm_Activation);
+                    this.parentForm.Activated -= new EventHandler(parentForm_Activation);
+                    this.parentForm.Deactivate -= new EventHandler(parentForm_Activation);
                 }
 
-                this.iq = parentForm;
+                this.parentForm = parentForm;
 
-                if (this.iq != null)
+                if (this.parentForm != null)
                 {
-                    this.iq.Activated += new EventHandler(parentForm_Activation);
-                    this.iq.Deactivate += new EventHandler(parentForm_Activation);
+                    this.parentForm.Activated += new EventHandler(parentForm_Activation);
+                    this.parentForm.Deactivate += new EventHandler(parentForm_Activation);
                 }
             }
         }
@@ -296,7 +296,7 @@ namespace Janus.Windows.ExplorerBar
             ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.groupsFormatStyle);
             ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.itemsFormatStyle);
 
-            this.ip = false;
+            this.containersLaidOut = false;
 
             // Running bottom of each column. A group that spans several columns starts below the
             // lowest of them.
@@ -304,7 +304,7 @@ namespace Janus.Windows.ExplorerBar
 
             // The layout is shifted up by the scroll position, counted in steps of 8 pixels. The
             // same shift is added back at the end to get the full content height.
-            offset = this.innerBounds.Top + this.topMargin - this.iw * 8;
+            offset = this.innerBounds.Top + this.topMargin - this.scrollPosition * 8;
             for (int i = 0; i < cPanels; i++)
             {
                 spans[i] = offset;
@@ -374,7 +374,7 @@ namespace Janus.Windows.ExplorerBar
 
                     if (spanToGo > 1)
                     {
-                        this.iz = true;
+                        this.spanningGroups = true;
                     }
 
                     currentOffset = initialOffset;
@@ -421,13 +421,13 @@ namespace Janus.Windows.ExplorerBar
 
                     // Now, update the layout to reflect this.
                     groupRectangle = new Rectangle(currentLeft, offset, panelWidth, itemHeight);
-                    group.ItemsArea = groupRectangle;
+                    group.HeaderRectangle = groupRectangle;
                     offset += itemHeight;
 
                     if (group.Container)
                     {
                         // The group is displayed in a container control.
-                        this.ip = true;
+                        this.containersLaidOut = true;
                         hasItems = true;
 
                         if (group.ContainerControl == null)
@@ -458,7 +458,7 @@ namespace Janus.Windows.ExplorerBar
                                 currentLeft, offset,
                                 panelWidth, groupContainerHeight);
 
-                            group.ItemAreas = groupContainerRectangle;
+                            group.ContainerBounds = groupContainerRectangle;
 
                             groupContainerControl.Visible = true;
                             groupContainerControl.Enabled = group.Enabled;
@@ -469,7 +469,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             // Hide the container
                             groupContainerControl.Visible = false;
-                            group.ItemAreas = Rectangle.Empty;
+                            group.ContainerBounds = Rectangle.Empty;
                         }
 
                         // Hide any item's container
@@ -477,7 +477,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             if (item.Container)
                             {
-                                item.ItemsArea = Rectangle.Empty;
+                                item.BoundsInternal = Rectangle.Empty;
                                 if (item.ContainerControl != null)
                                 {
                                     item.ContainerControl.Visible = false;
@@ -523,7 +523,7 @@ namespace Janus.Windows.ExplorerBar
 
                                 if (item.Container)
                                 {
-                                    this.ip = true;
+                                    this.containersLaidOut = true;
                                     if (item.ContainerControl == null)
                                     {
                                         this.InitializeContainerControl(item);
@@ -549,7 +549,7 @@ namespace Janus.Windows.ExplorerBar
                                     containerControlRectangle = new Rectangle(
                                         currentLeft + leftOffset, offset + topOffset,
                                         panelWidth - widthReduction, containerControlHeight);
-                                    item.ItemsArea = containerControlRectangle;
+                                    item.BoundsInternal = containerControlRectangle;
                                     if (!containerControl.Visible)
                                     {
                                         containerControl.Visible = true;
@@ -575,7 +575,7 @@ namespace Janus.Windows.ExplorerBar
                                             currentLeft + leftOffset, offset + topOffset,
                                             panelWidth - widthReduction, itemControlHeight);
 
-                                    item.ItemsArea = itemControlRectangle;
+                                    item.BoundsInternal = itemControlRectangle;
 
                                     offset += itemControlHeight;
 
@@ -584,11 +584,11 @@ namespace Janus.Windows.ExplorerBar
                             }
                             else
                             {
-                                item.ItemsArea = Rectangle.Empty;
+                                item.BoundsInternal = Rectangle.Empty;
                                 if (item.ContainerControl != null)
                                 {
                                     item.ContainerControl.Visible = false;
-                                    this.ip = true;
+                                    this.containersLaidOut = true;
                                 }
                             }
 
@@ -596,12 +596,12 @@ namespace Janus.Windows.ExplorerBar
 
                         offset += bottomPadding;
 
-                        group.ItemAreas = new Rectangle(currentLeft, group.ItemsArea.Bottom, panelWidth, offset - group.ItemsArea.Bottom);
+                        group.ContainerBounds = new Rectangle(currentLeft, group.HeaderRectangle.Bottom, panelWidth, offset - group.HeaderRectangle.Bottom);
 
                         // The gap after a group is skipped only when the group has no header and
                         // an inner area of at most 1 pixel, so a group with nothing to show takes
                         // no space.
-                        if (group.ItemAreas.Height > 1 || group.ItemsArea.Height != 0)
+                        if (group.ContainerBounds.Height > 1 || group.HeaderRectangle.Height != 0)
                         {
                             offset += this.groupSeparation;
                         }
@@ -611,7 +611,7 @@ namespace Janus.Windows.ExplorerBar
                         // cleared.
                         if (!hasItems)
                         {
-                            group.ItemAreas = Rectangle.Empty;
+                            group.ContainerBounds = Rectangle.Empty;
                         }
 
                         for (int col = 0; col < spanToGo; col++)
@@ -624,15 +624,15 @@ namespace Janus.Windows.ExplorerBar
                 }
                 else
                 {
-                    group.ItemsArea = Rectangle.Empty;
-                    group.ItemAreas = Rectangle.Empty;
+                    group.HeaderRectangle = Rectangle.Empty;
+                    group.ContainerBounds = Rectangle.Empty;
                     if (group.ContainerControl != null)
                     {
                         group.ContainerControl.Visible = false;
                     }
                     foreach (ExplorerBarItem ex in group.Items)
                     {
-                        ex.ItemsArea = Rectangle.Empty;
+                        ex.BoundsInternal = Rectangle.Empty;
                         if (ex.ContainerControl != null)
                         {
                             ex.ContainerControl.Visible = false;
@@ -653,17 +653,17 @@ namespace Janus.Windows.ExplorerBar
                 }
             }
 
-            this.hp = 30;
+            this.minimumWrapWidth = 30;
             offset = currentOffset;
 
             finalFormatStyle.Release();
-            this.ho = true;
+            this.itemsMeasured = true;
 
-            // Removes the gap added after the last group, then takes back the scroll shift, so ir
+            // Removes the gap added after the last group, then takes back the scroll shift, so innerHeight
             // holds the content height whatever the scroll position.
             offset -= this.groupSeparation;
-            offset += this.iw * 8;
-            this.ir = offset;
+            offset += this.scrollPosition * 8;
+            this.innerHeight = offset;
 
             // Content shorter than the client area is counted as filling it, so the scroll range
             // is never smaller than the page.
@@ -681,7 +681,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 scrollTest += 1;
             }
-            this.UpdateScrollbarInfo(0, scrollTest, clientWorkingArea, this.iw);
+            this.UpdateScrollbarInfo(0, scrollTest, clientWorkingArea, this.scrollPosition);
 
             if (clientWorkingArea >= scrollTest)
             {
@@ -706,11 +706,11 @@ namespace Janus.Windows.ExplorerBar
                 if (this.scrollBar.Visible)
                 {
                     this.scrollBar.Visible = false;
-                    if (!this.ja && !this.scrollBar.Visible)
+                    if (!this.animating && !this.scrollBar.Visible)
                     {
-                        if (this.hq)
+                        if (this.singleLineForced)
                         {
-                            this.hp = 30 + this.scrollBar.Width + 1;
+                            this.minimumWrapWidth = 30 + this.scrollBar.Width + 1;
                         }
 
                         this.MeasureGroups(g, inheritedFormatStyle);
@@ -724,11 +724,11 @@ namespace Janus.Windows.ExplorerBar
             else if (!this.scrollBar.Visible)
             {
                 this.scrollBar.Visible = true;
-                if (!this.ja && this.scrollBar.Visible)
+                if (!this.animating && this.scrollBar.Visible)
                 {
-                    if (this.hq)
+                    if (this.singleLineForced)
                     {
-                        this.hp = 30;
+                        this.minimumWrapWidth = 30;
                     }
 
                     this.MeasureGroups(g, inheritedFormatStyle);
@@ -755,7 +755,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     return 0;
                 }
-                return this.ir;
+                return this.innerHeight;
             }
         }
 
@@ -763,28 +763,28 @@ namespace Janus.Windows.ExplorerBar
         {
             // Layout flags are cleared here and set again by the measuring pass, so they describe
             // only the current layout.
-            this.hq = false;
-            this.iz = false;
-            this.ip = false;
+            this.singleLineForced = false;
+            this.spanningGroups = false;
+            this.containersLaidOut = false;
 
             #region Control resized
 
             this.CheckControl();
 
-            if (this.gu == null)
+            if (this.overlay == null)
             {
-                this.gu = new ExplorerBarOverlay(this);
+                this.overlay = new ExplorerBarOverlay(this);
             }
-            // The overlay is added once and covers the whole client area. It shows only while gv
+            // The overlay is added once and covers the whole client area. It shows only while overlayValue
             // is not zero.
-            if (!this.Controls.Contains(this.gu))
+            if (!this.Controls.Contains(this.overlay))
             {
-                this.Controls.Add(this.gu);
+                this.Controls.Add(this.overlay);
             }
 
-            this.gu.Value = this.gv;
-            this.gu.Bounds = this.ClientRectangle;
-            this.gu.Visible = this.gv == 0 ? false : true;
+            this.overlay.Value = this.overlayValue;
+            this.overlay.Bounds = this.ClientRectangle;
+            this.overlay.Visible = this.overlayValue == 0 ? false : true;
 
             #endregion
 
@@ -800,7 +800,7 @@ namespace Janus.Windows.ExplorerBar
                 this.scrollBar.SetBounds(this.innerBounds.Left, this.innerBounds.Top, scrollWidth, this.innerBounds.Height);
             }
 
-            int offset = this.innerBounds.Top + this.topMargin - this.iw * 8;
+            int offset = this.innerBounds.Top + this.topMargin - this.scrollPosition * 8;
             int left = this.innerBounds.Left + this.leftMargin;
             int availableSpace = 0;
             // Space is taken for the bar only while it shows. In right-to-left layout the content
@@ -861,7 +861,7 @@ namespace Janus.Windows.ExplorerBar
                     }
 
                     groupRectangle = new Rectangle(left, offset, availableSpace, groupHeaderHeight);
-                    group.ItemsArea = groupRectangle;
+                    group.HeaderRectangle = groupRectangle;
                     offset += groupHeaderHeight;
 
                     int modtop = 0;
@@ -874,7 +874,7 @@ namespace Janus.Windows.ExplorerBar
 
                         #region Group is on a container control
 
-                        this.ip = true;
+                        this.containersLaidOut = true;
                         hasItems = true;
 
                         if (group.ContainerControl == null)
@@ -901,7 +901,7 @@ namespace Janus.Windows.ExplorerBar
                             }
 
                             groupContainerRectangle = new Rectangle(left, offset, availableSpace, groupContainerHeight);
-                            group.ItemAreas = groupContainerRectangle;
+                            group.ContainerBounds = groupContainerRectangle;
 
                             if (!groupContainer.Visible)
                             {
@@ -915,7 +915,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             // Hide the container
                             groupContainer.Visible = false;
-                            group.ItemAreas = Rectangle.Empty;
+                            group.ContainerBounds = Rectangle.Empty;
                         }
 
                         // Hide any item's container
@@ -923,7 +923,7 @@ namespace Janus.Windows.ExplorerBar
                         {
                             if (ex.Container)
                             {
-                                ex.ItemsArea = Rectangle.Empty;
+                                ex.BoundsInternal = Rectangle.Empty;
                                 if (ex.ContainerControl != null)
                                 {
                                     ex.ContainerControl.Visible = false;
@@ -972,7 +972,7 @@ namespace Janus.Windows.ExplorerBar
                                 {
                                     #region Item is on a container control
 
-                                    this.ip = true;
+                                    this.containersLaidOut = true;
                                     if (item.ContainerControl == null)
                                     {
                                         this.InitializeContainerControl(item);
@@ -997,7 +997,7 @@ namespace Janus.Windows.ExplorerBar
                                         left + toLeft, offset + modtop,
                                         availableSpace - toRight, groupContainerHeight);
 
-                                    item.ItemsArea = groupContainerRectangle;
+                                    item.BoundsInternal = groupContainerRectangle;
                                     if (!groupContainer.Visible)
                                     {
                                         groupContainer.Visible = true;
@@ -1032,7 +1032,7 @@ namespace Janus.Windows.ExplorerBar
                                             left + toLeft, offset + modtop,
                                             availableSpace - toRight, pannelHeight);
 
-                                    item.ItemsArea = pannelRectangle;
+                                    item.BoundsInternal = pannelRectangle;
 
                                     offset += pannelHeight;
 
@@ -1044,12 +1044,12 @@ namespace Janus.Windows.ExplorerBar
                             }
                             else
                             {
-                                item.ItemsArea = Rectangle.Empty;
+                                item.BoundsInternal = Rectangle.Empty;
 
                                 if (item.ContainerControl != null)
                                 {
                                     item.ContainerControl.Visible = false;
-                                    this.ip = true;
+                                    this.containersLaidOut = true;
                                 }
                             }
                         }
@@ -1060,16 +1060,16 @@ namespace Janus.Windows.ExplorerBar
 
                         // Calculate the group's inner area,
                         // used for hit detection
-                        group.ItemAreas = new Rectangle(left, group.ItemsArea.Bottom, availableSpace, offset - group.ItemsArea.Bottom);
+                        group.ContainerBounds = new Rectangle(left, group.HeaderRectangle.Bottom, availableSpace, offset - group.HeaderRectangle.Bottom);
 
-                        if (group.ItemAreas.Height > 1 || group.ItemsArea.Height != 0)
+                        if (group.ContainerBounds.Height > 1 || group.HeaderRectangle.Height != 0)
                         {
                             offset += this.groupSeparation;
                         }
 
                         if (!hasItems)
                         {
-                            group.ItemAreas = Rectangle.Empty;
+                            group.ContainerBounds = Rectangle.Empty;
                         }
                     }
 
@@ -1079,11 +1079,11 @@ namespace Janus.Windows.ExplorerBar
                 {
                     #region Group is not visible
 
-                    group.ItemsArea = Rectangle.Empty;
-                    group.ItemAreas = Rectangle.Empty;
+                    group.HeaderRectangle = Rectangle.Empty;
+                    group.ContainerBounds = Rectangle.Empty;
                     foreach (ExplorerBarItem ex in group.Items)
                     {
-                        ex.ItemsArea = Rectangle.Empty;
+                        ex.BoundsInternal = Rectangle.Empty;
                         if (ex.ContainerControl != null)
                         {
                             ex.ContainerControl.Visible = false;
@@ -1097,14 +1097,14 @@ namespace Janus.Windows.ExplorerBar
                     #endregion
                 }
             }
-            this.hp = 30;
+            this.minimumWrapWidth = 30;
 
             finalFormatStyle.Release();
-            this.ho = true;
+            this.itemsMeasured = true;
 
             offset -= this.groupSeparation;
-            offset += this.iw * 8;
-            this.ir = offset;
+            offset += this.scrollPosition * 8;
+            this.innerHeight = offset;
 
             if (offset < this.innerBounds.Bottom)
             {
@@ -1117,7 +1117,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 scrollTest += 1;
             }
-            this.UpdateScrollbarInfo(0, scrollTest, clientWorkingArea, this.iw);
+            this.UpdateScrollbarInfo(0, scrollTest, clientWorkingArea, this.scrollPosition);
 
             if (clientWorkingArea >= scrollTest)
             {
@@ -1132,7 +1132,7 @@ namespace Janus.Windows.ExplorerBar
             // so the content isn't left shifted up with no way to scroll back.
             if (this.verticalScrollBarMode == VerticalScrollBar.Never)
             {
-                this.iw = 0;
+                this.scrollPosition = 0;
                 if (this.scrollBar.Visible)
                 {
                     this.scrollBar.Visible = false;
@@ -1143,15 +1143,15 @@ namespace Janus.Windows.ExplorerBar
             }
             else if (!this.scrollBar.Enabled && this.verticalScrollBarMode == VerticalScrollBar.Automatic)
             {
-                this.iw = 0;
+                this.scrollPosition = 0;
                 if (this.scrollBar.Visible)
                 {
                     this.scrollBar.Visible = false;
                     if (!this.scrollBar.Visible)
                     {
-                        if (this.hq)
+                        if (this.singleLineForced)
                         {
-                            this.hp = 30 + this.scrollBar.Width;
+                            this.minimumWrapWidth = 30 + this.scrollBar.Width;
                         }
 
                         this.MeasureGroups(g, inheritedFormatStyle);
@@ -1167,9 +1167,9 @@ namespace Janus.Windows.ExplorerBar
                 this.scrollBar.Visible = true;
                 if (this.scrollBar.Visible)
                 {
-                    if (this.hq)
+                    if (this.singleLineForced)
                     {
-                        this.hp = 30;
+                        this.minimumWrapWidth = 30;
                     }
 
                     this.MeasureGroups(g, inheritedFormatStyle);
@@ -1181,7 +1181,7 @@ namespace Janus.Windows.ExplorerBar
             }
 
             // Keeps the overlay above the container controls made visible during layout.
-            this.gu.BringToFront();
+            this.overlay.BringToFront();
         }
 
         [DefaultValue(1)]
@@ -1214,14 +1214,14 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return iu;
+                return useFlatCaptionBorder;
             }
         }
         internal void SetUseFlatCaptionBorder(bool value)
         {
-            if (iu != value)
+            if (useFlatCaptionBorder != value)
             {
-                iu = value;
+                useFlatCaptionBorder = value;
             }
         }
 
@@ -1257,8 +1257,8 @@ namespace Janus.Windows.ExplorerBar
             // so layout goes on.
             try
             {
-                this.scrollBar.MinValue = minValue;
-                this.scrollBar.MaxValue = maxValue;
+                this.scrollBar.Minimum = minValue;
+                this.scrollBar.Maximum = maxValue;
                 // LargeChange is kept at 1 or more even when the client area is under 8 pixels
                 // tall.
                 if (largeChange > 0)
@@ -1325,8 +1325,8 @@ namespace Janus.Windows.ExplorerBar
         {
             ExplorerBarFormatStyle currentFormatStyle = this.CreateDefaultAppearance();
 
-            // Layout runs lazily on the first paint once ho is cleared. Measuring sets ho again.
-            if (!this.ho)
+            // Layout runs lazily on the first paint once itemsMeasured is cleared. Measuring sets itemsMeasured again.
+            if (!this.itemsMeasured)
             {
                 this.MeasureGroups(g, currentFormatStyle);
             }

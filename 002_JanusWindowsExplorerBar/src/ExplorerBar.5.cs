@@ -16,8 +16,8 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// Resets the pacing that ElapsedTime uses, so each animation starts with a 50 ms frame
 			// and speeds up from there.
-			jb = 50;
-			ja = true;
+			animationDelay = 50;
+			animating = true;
 			long t1 = DateTime.Now.Ticks;
 			ExplorerBarFormatStyle style = StyleSheet;
 			SetStyles();
@@ -144,8 +144,8 @@ namespace Janus.Windows.ExplorerBar
 				// branch.
 				this.innerBounds.Height -= group.CalcClientRectangle().Height;
 				group._collapsed = false;
-				// ja is cleared before the relayout and repaint that follow the animation.
-				ja = false;
+				// animating is cleared before the relayout and repaint that follow the animation.
+				animating = false;
 				RecalcLayout(gtb, style);
 				Invalidate(true);
 				Update();
@@ -165,7 +165,7 @@ namespace Janus.Windows.ExplorerBar
 					if(nvislargeIL)
 					{
 						scrollBar.Visible = false;
-						ho = true;
+						itemsMeasured = true;
 						muestrc = true;
 					}
 				}
@@ -234,7 +234,7 @@ namespace Janus.Windows.ExplorerBar
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
-				ja = false;
+				animating = false;
 				// Puts back the visibility that the relayout computed before the animation.
 				scrollBar.Visible = nvislargeIL;
 				this.innerBounds.Height -= group.CalcClientRectangle().Height;
@@ -275,17 +275,17 @@ namespace Janus.Windows.ExplorerBar
 		}
 
         /// <summary>
-        /// Paces the animation frames. A tick is 100 ns, so jb * 10000 ticks is jb milliseconds.
+        /// Paces the animation frames. A tick is 100 ns, so animationDelay * 10000 ticks is animationDelay milliseconds.
         /// Each frame that fires cuts the next wait by 5 ms: starting from 50 the waits are 50, 45,
-        /// 40 … 5 ms. From the eleventh frame on, jb is zero or negative and every call returns
+        /// 40 … 5 ms. From the eleventh frame on, animationDelay is zero or negative and every call returns
         /// true.
         /// </summary>
         internal bool ElapsedTime(long tempTime)
 		{
 			long elapsed = DateTime.Now.Ticks - tempTime;
-			if(elapsed >= this.jb * 10000L)
+			if(elapsed >= this.animationDelay * 10000L)
 			{
-				jb -= 5;
+				animationDelay -= 5;
 				return true;
 			}
 			else
@@ -303,12 +303,12 @@ namespace Janus.Windows.ExplorerBar
 			}
 			set
 			{
-				// Only a real change repaints. ip picks between a full relayout and a plain
+				// Only a real change repaints. containersLaidOut picks between a full relayout and a plain
 				// invalidate.
 				if(this.showGroupBorder != value)
 				{
 					this.showGroupBorder = value;
-					if(ip)
+					if(containersLaidOut)
 					{
 						RecalcLayout(true);
 					}
@@ -376,7 +376,7 @@ namespace Janus.Windows.ExplorerBar
 
 		/// <summary>
 		/// Returns the image-list index for a button item, or -1. Disabled index first, when the
-		/// item, its group or the control is disabled. Then the selected index when the item is id,
+		/// item, its group or the control is disabled. Then the selected index when the item is selectedItem,
 		/// then the focus index when it is focused. After those comes ImageIndex, then the default
 		/// defaultItemImageIndex. An index outside imageList is skipped and the next choice is tried. Items with their own
 		/// Image or Icon always get -1, so DrawItem draws those directly.
@@ -396,7 +396,7 @@ namespace Janus.Windows.ExplorerBar
 								if(exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < imageList.Images.Count)
 									return exbi.ImageDisabledIndex;
 							}
-							else if( exbi == id)
+							else if( exbi == selectedItem)
 							{
 								if(exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex <imageList.Images.Count )
 									return exbi.ImageSelectedIndex;
@@ -444,7 +444,7 @@ namespace Janus.Windows.ExplorerBar
                                 if (exbi.ImageDisabledIndex >= 0 && exbi.ImageDisabledIndex < imageList.Images.Count)
                                     return imageList.Images[exbi.ImageDisabledIndex];
                             }
-                            else if (exbi == id)
+                            else if (exbi == selectedItem)
                             {
                                 if (exbi.ImageSelectedIndex >= 0 && exbi.ImageSelectedIndex < imageList.Images.Count)
                                     return imageList.Images[exbi.ImageSelectedIndex];
@@ -637,7 +637,7 @@ namespace Janus.Windows.ExplorerBar
 			}
 
 			int iw=0;
-			int hoverGroupFormatStyle=0;
+			int ih=0;
 			Size size = Size.Empty;
             
 
@@ -666,9 +666,9 @@ namespace Janus.Windows.ExplorerBar
 					size = CalculateItemImageSize(exbi);
 					
 					
-					// iw holds the image height and hoverGroupFormatStyle its width.
+					// iw holds the image height and ih its width.
 					iw = size.Height;
-					hoverGroupFormatStyle = size.Width;
+					ih = size.Width;
 					int actualIPos = 0;
 					// The image is centred vertically when the row is taller than it, otherwise
 					// bottom-aligned 2 px above the row bottom. Example: row top 100, height 24,
@@ -686,7 +686,7 @@ namespace Janus.Windows.ExplorerBar
                     {
                         // A near image sits 5 px in after the indent. Near text then starts 4 px
                         // right of it and gives up the image width plus 9 px.
-                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, hoverGroupFormatStyle, iw);
+                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, ih, iw);
                         if (actualTextAlign == Alignment.Near)
 						{
 							rectText.X = rctImage.Right + 4;
@@ -699,7 +699,7 @@ namespace Janus.Windows.ExplorerBar
                     {
                         // A far image sits 5 px from the right edge. Only far-aligned text gives
                         // up room for it.
-                        rctImage = new Rectangle(rect.Right - hoverGroupFormatStyle - 5, actualIPos, hoverGroupFormatStyle, iw);
+                        rctImage = new Rectangle(rect.Right - ih - 5, actualIPos, ih, iw);
                         if (actualTextAlign == Alignment.Far)
                         {
                             rectText.Width -= rctImage.Width + 9;
@@ -707,8 +707,8 @@ namespace Janus.Windows.ExplorerBar
                     }
                     else
                     {
-                        int xCent = rect.Left + exbi.Indent + (rect.Width - hoverGroupFormatStyle) / 2;
-                        rctImage = new Rectangle(xCent, actualIPos, hoverGroupFormatStyle, iw);
+                        int xCent = rect.Left + exbi.Indent + (rect.Width - ih) / 2;
+                        rctImage = new Rectangle(xCent, actualIPos, ih, iw);
 
                     }
 					xImgPos = rctImage.Left;
@@ -731,7 +731,7 @@ namespace Janus.Windows.ExplorerBar
 					}
 					// The selected or focused style is built from stl again, so it replaces the
 					// hover style instead of layering on it.
-					if((ie && id == exbi) || (ia == exbi && exbi._state == ItemState.Focus))
+					if((keepSelection && selectedItem == exbi) || (currentItem == exbi && exbi._state == ItemState.Focus))
 					{
 						itemStyle = stl.Extend(selectedItemFormatStyle);
 						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
@@ -876,11 +876,11 @@ namespace Janus.Windows.ExplorerBar
 								DrawGroupText(dc,exbi.Text,drawFont, itemStyle.ForegroundThemeStyle,rectText, ExplorerArea.Items, stringFormat, hov, true );
 							}
 						}
-						// A dashed focus rectangle goes around jo's text, only when the control
-						// contains focus and hb is set. Its width is the measured text plus the
+						// A dashed focus rectangle goes around activeItem's text, only when the control
+						// contains focus and showFocusCues is set. Its width is the measured text plus the
 						// gap from the item's left edge to the text. Centred text uses the full
 						// item bounds.
-						if (this.ShowFocusRectangle && this.ContainsFocus && exbi == jo && hb)
+						if (this.ShowFocusRectangle && this.ContainsFocus && exbi == activeItem && showFocusCues)
 						{
 							Pen pen = new Pen(SystemColors.ControlText);
 							int strw = (int)dc.MeasureString(exbi.Text, drawFont, 0, stringFormat).Width;

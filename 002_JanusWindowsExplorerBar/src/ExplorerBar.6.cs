@@ -102,10 +102,10 @@ namespace Janus.Windows.ExplorerBar
         internal void DrawText(Graphics graphics, AlphaMode alphaMode, string text, Font font, StringFormat format,
             Rectangle bounds, bool isGroup)
         {
-            if (jk == null)
-                jk = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, alpha, alphaMode);
-            if (jk != null)
-                graphics.DrawString(text, font, jk, bounds, format);
+            if (disabledTextBrush == null)
+                disabledTextBrush = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, alpha, alphaMode);
+            if (disabledTextBrush != null)
+                graphics.DrawString(text, font, disabledTextBrush, bounds, format);
         }
 
         #endregion
@@ -213,7 +213,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 //Draw border
                 Color color = BackColor;
-                innerBounds = GraphicsHelper.GetOffice2007Border(graphics, color, hm, ClientRectangle, GetEffectiveBorderStyle());
+                innerBounds = JNSL.DrawBorder(graphics, color, flatBorderColor, ClientRectangle, GetEffectiveBorderStyle());
                 return;
             }
             if (themeBuilder == null)
@@ -254,7 +254,7 @@ namespace Janus.Windows.ExplorerBar
         internal void ToggleGroupExpanded(ExplorerBarGroup group)
         {
             GroupCancelEventArgs ce = new GroupCancelEventArgs(group);
-            bool expand = !group.expanded;
+            bool expand = !group.Expanded;
             if (group.Expanded)
                 OnGroupCollapsing(ce);
             else
@@ -262,8 +262,8 @@ namespace Janus.Windows.ExplorerBar
             if (!ce.Cancel)
             {
                 GroupEventArgs ge = new GroupEventArgs(group);
-                group.SetExpanded(expand);
-                if (effect != Effect.None && !DesignMode && !ip && !iz)
+                group.c(expand);
+                if (effect != Effect.None && !DesignMode && !containersLaidOut && !spanningGroups)
                 {
                     if (group.Items.Count > 0)
                         AnimateGroup(group);
@@ -325,12 +325,12 @@ namespace Janus.Windows.ExplorerBar
             GroupEventArgs grpe;
 
             if (HotGroup != null
-                && (HotGroup.ItemState == ItemState.Selected || HotGroup.ItemState == ItemState.SelectedFocus)
+                && (HotGroup.State == ItemState.Selected || HotGroup.State == ItemState.SelectedFocus)
                 && HotGroup.Enabled)
             {
                 HotGroup.SelectItem(false);
 
-                if (jm)
+                if (innerAreaPressed)
                 {
                     if (hoveringGroup.InnerAreaBounds.Contains(e.X, e.Y))
                     {
@@ -347,7 +347,7 @@ namespace Janus.Windows.ExplorerBar
                         }
                     }
                 }
-                else if (PressedGroup == HotGroup)
+                else if (pressedGroup == HotGroup)
                 {
                     eGroup = HotGroup;
 
@@ -365,23 +365,23 @@ namespace Janus.Windows.ExplorerBar
                         Invalidate(eGroup.FullRectangle);
                     }
                     if (hoveringGroup != null)
-                        HotGroup.SetItemState(ItemState.Focus);
+                        HotGroup.State = ItemState.Focus;
                 }
             }
-            else if (PressedItem != null)
+            else if (pressedItem != null)
             {
-                if (PressedItem == GetItemAt(e.X, e.Y))
+                if (pressedItem == GetItemAt(e.X, e.Y))
                 {
                     //Fire the ItemClick event
-                    ItemEventArgs ie = new ItemEventArgs(PressedItem);
-                    SelectedItem = PressedItem;
-                    SetActiveItem(PressedItem);
+                    ItemEventArgs ie = new ItemEventArgs(pressedItem);
+                    SelectedItem = pressedItem;
+                    SetActiveItem(pressedItem);
                     OnItemClick(ie);
                 }
             }
-            jm = false;
-            PressedGroup = null;
-            PressedItem = null;
+            innerAreaPressed = false;
+            pressedGroup = null;
+            pressedItem = null;
         }
         #endregion
 
@@ -398,21 +398,21 @@ namespace Janus.Windows.ExplorerBar
             if (e.Button == MouseButtons.Left)
             {
                 //Workaround to get Mouse down on Inactive Window.
-                if (hf)
+                if (selectable)
                     GraphicsHelper.EnableHiddenform(this);
                 ExplorerBarGroup group = GetGroup(e.X, e.Y);
                 if (group != null && group.Enabled && Enabled)
                 {
-                    jm = group.InnerAreaBounds.Contains(e.X, e.Y);
+                    innerAreaPressed = group.InnerAreaBounds.Contains(e.X, e.Y);
 
-                    group.SetItemState(ItemState.SelectedFocus);
+                    group.State = ItemState.SelectedFocus;
 
-                    if (jm)
+                    if (innerAreaPressed)
                         group.SelectItem(true);
                     else
                         SetHotGroup(group);
 
-                    PressedGroup = group;
+                    pressedGroup = group;
 
                     return;
                 }
@@ -425,7 +425,7 @@ namespace Janus.Windows.ExplorerBar
                     HotItem.Enabled &&
                     Enabled && HotItem.Group.Enabled && !HotItem.Container)
                 {
-                    PressedItem = HotItem;
+                    pressedItem = HotItem;
                 }
             }
         }
@@ -458,7 +458,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     HotGroup.SelectItem(false);
                     hoveringGroup.IsItemActive = false;
-                    hoveringGroup.SetItemState(ItemState.Normal);
+                    hoveringGroup.State = ItemState.Normal;
                     rcBounds = hoveringGroup.FullRectangle;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
@@ -468,23 +468,23 @@ namespace Janus.Windows.ExplorerBar
 
                 if (hoveringGroup != null)
                 {
-                    if (hoveringGroup.ItemState != ItemState.Selected
-                        && hoveringGroup.ItemState != ItemState.SelectedFocus
+                    if (hoveringGroup.State != ItemState.Selected
+                        && hoveringGroup.State != ItemState.SelectedFocus
                         && !hoveringGroup.IsItemActive)
-                        hoveringGroup.SetItemState(ItemState.Focus);
+                        hoveringGroup.State = ItemState.Focus;
                     rcBounds = hoveringGroup.FullRectangle;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
                 }
             }
             else
-                if (hoveringGroup != null && hoveringGroup.ItemState != ItemState.SelectedFocus)
+                if (hoveringGroup != null && hoveringGroup.State != ItemState.SelectedFocus)
                 {
-                    if (nHotGroup.IsItemActive || jm)
-                        hoveringGroup.SetItemState(ItemState.Normal);
+                    if (nHotGroup.IsItemActive || innerAreaPressed)
+                        hoveringGroup.State = ItemState.Normal;
                     else
                     {
-                        hoveringGroup.SetItemState(ItemState.Focus);
+                        hoveringGroup.State = ItemState.Focus;
                         Rectangle rcBounds = hoveringGroup.FullRectangle;
                         rcBounds.Inflate(1, 1);
                         Invalidate(rcBounds);
@@ -494,20 +494,20 @@ namespace Janus.Windows.ExplorerBar
 
         private ExplorerBarItem ActiveItem
         {
-            get { return jo; }
+            get { return activeItem; }
         }
         private void SetActiveItem(ExplorerBarItem nSelItem)
         {
-            if (jo != nSelItem)
+            if (activeItem != nSelItem)
             {
-                if (!hf && nSelItem != null)
+                if (!selectable && nSelItem != null)
                     return;
-                jo = nSelItem;
-                if (jo != null)
+                activeItem = nSelItem;
+                if (activeItem != null)
                 {
                     if (!ActiveItem.Container && !Focused)
                         GraphicsHelper.EnableHiddenform(this);
-                    jp = null;
+                    activeGroup = null;
                 }
                 SelectedItem = nSelItem;
                 Invalidate();
@@ -518,21 +518,21 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                if (jp != null)
-                    return jp;
-                return (jo != null ? jo.Group : null);
+                if (activeGroup != null)
+                    return activeGroup;
+                return (activeItem != null ? activeItem.Group : null);
             }
         }
 
         private void SetActiveGroup(ExplorerBarGroup _selGroup)
         {
-            if (jp != _selGroup)
+            if (activeGroup != _selGroup)
             {
-                if (!hf && _selGroup != null)
+                if (!selectable && _selGroup != null)
                     return;
-                jp = _selGroup;
-                if (jp != null)
-                    jo = null;
+                activeGroup = _selGroup;
+                if (activeGroup != null)
+                    activeItem = null;
 
                 Invalidate();
             }
@@ -568,16 +568,16 @@ namespace Janus.Windows.ExplorerBar
         {
             if (csr == null)
             {
-                if (jr != null)
+                if (previousCursor != null)
                 {
-                    Cursor = jr;
-                    jr = null;
+                    Cursor = previousCursor;
+                    previousCursor = null;
                 }
             }
             else if (csr != Cursor)
             {
-                if (jr == null)
-                    jr = Cursor;
+                if (previousCursor == null)
+                    previousCursor = Cursor;
                 Cursor = csr;
             }
         }
@@ -593,27 +593,27 @@ namespace Janus.Windows.ExplorerBar
 
                 if (gb.ToolTipText != string.Empty)
                 {
-                    if (jv != gb.InstanceID)
+                    if (lastMouseHoverOverGroup != gb.InstanceID)
                     {
-                        jv = gb.InstanceID;
-                        ju = -1;
+                        lastMouseHoverOverGroup = gb.InstanceID;
+                        lastMouseHoverOverArea = -1;
                         CreateTip(gb.ToolTipText);
                     }
                 }
-                else if (jt != null)
+                else if (toolTip1 != null)
                 {
-                    jt.Dispose();
-                    jt = null;
-                    ju = -1;
-                    jv = -1;
+                    toolTip1.Dispose();
+                    toolTip1 = null;
+                    lastMouseHoverOverArea = -1;
+                    lastMouseHoverOverGroup = -1;
                 }
 
                 if (e.Button == MouseButtons.Left)
                 {
-                    if (jm)
+                    if (innerAreaPressed)
                         gb.SelectItem(gb.InnerAreaBounds.Contains(e.X, e.Y));
                     else
-                        gb.SetItemState(ItemState.SelectedFocus);
+                        gb.State = ItemState.SelectedFocus;
                 }
 
                 SetHotItem(null);
@@ -634,10 +634,10 @@ namespace Janus.Windows.ExplorerBar
                     SetCursor(it.Cursor);
 
                     if (it.ToolTipText != string.Empty
-                        && ju != it.InstanceID)
+                        && lastMouseHoverOverArea != it.InstanceID)
                     {
-                        ju = it.InstanceID;
-                        jv = -1;
+                        lastMouseHoverOverArea = it.InstanceID;
+                        lastMouseHoverOverGroup = -1;
                         CreateTip(it.ToolTipText);
                     }
                     SetHotItem(it);
@@ -646,12 +646,12 @@ namespace Janus.Windows.ExplorerBar
                 {
                     SetCursor(null);
 
-                    if (jt != null)
+                    if (toolTip1 != null)
                     {
-                        jt.Dispose();
-                        jt = null;
-                        ju = -1;
-                        jv = -1;
+                        toolTip1.Dispose();
+                        toolTip1 = null;
+                        lastMouseHoverOverArea = -1;
+                        lastMouseHoverOverGroup = -1;
                     }
                     SetHotItem(null);
                 }
@@ -671,13 +671,13 @@ namespace Janus.Windows.ExplorerBar
             {
                 if (enableToolTips)
                 {
-                    if (jt != null)
+                    if (toolTip1 != null)
                     {
-                        jt.Dispose();
-                        jt = null;
+                        toolTip1.Dispose();
+                        toolTip1 = null;
                     }
-                    jt = new ToolTip();
-                    jt.SetToolTip(this, text);
+                    toolTip1 = new ToolTip();
+                    toolTip1.SetToolTip(this, text);
                 }
             }
         }

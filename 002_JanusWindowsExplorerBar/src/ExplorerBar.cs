@@ -120,6 +120,24 @@ namespace Janus.Windows.ExplorerBar
 		private AlphaMode backColorApha = AlphaMode.Opaque;
 		private AlphaMode backColorAlphaMode = AlphaMode.Empty;
 		private AlphaMode foreColorAlphaMode = AlphaMode.Empty;
+		private ExplorerBarItem currentItem;
+		private ExplorerBarGroup currentGroup;
+		private ExplorerBarItem selectedItem;
+		private bool keepSelection;
+		private Form parentForm;
+		private int innerHeight;
+		private bool useFlatCaptionBorder;
+		private ExplorerBarOverlay overlay;
+		private int overlayValue;
+		private bool containersLaidOut;
+		private bool spanningGroups;
+		private bool animating;
+		private int animationDelay;
+		private Brush disabledTextBrush;
+		private bool innerAreaPressed;
+		private ExplorerBarItem activeItem;
+		private ExplorerBarGroup activeGroup;
+		private bool showFocusCues;
 
 		#region Constructor and Destructor
 

@@ -301,8 +301,8 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// A layout pass is requested only when the group is in a collection that is attached
 			// to a bar. Until then the setters only store their values.
-			if (ls!=null && ls.a()!=null)
-				ls.e();
+			if (ls!=null && ls.Owner!=null)
+				ls.SetIndex();
 		}
 
 		internal void sf()
@@ -310,7 +310,7 @@ namespace Janus.Windows.ExplorerBar
 			// Only the owning collection is checked here; unlike sc, this does not need an
 			// attached bar.
 			if (ls!=null)
-				ls.f();
+				ls.InvalidateDraw();
 		}
 
 		/// <summary>
@@ -328,7 +328,7 @@ namespace Janus.Windows.ExplorerBar
 					// Switching container mode is passed to the owning collection. Without a
 					// collection, only the flag changes.
 					if (this.ls != null)
-						ls.c(this);
+						ls.OnAddContainerGroup(this);
 				}
 			}
 		}
@@ -394,8 +394,8 @@ namespace Janus.Windows.ExplorerBar
 					// already has a collection; otherwise that link is not made here.
 					if (this.ls!=null && this.lw!=null)
 					{
-						lw.kn = ls.a();
-						lw.ko = this;
+						lw.owner = ls.Owner;
+						lw.group = this;
 					}
 					this.sc();
 				}
@@ -794,7 +794,7 @@ namespace Janus.Windows.ExplorerBar
 					// When the bar reports true for this group, the hosted control is inset by one
 					// pixel on the left, right and bottom. For example, bounds (0, 20, 200, 100)
 					// become (1, 20, 198, 99).
-					if (this.ExplorerBar != null && this.ExplorerBar.d(this))
+					if (this.ExplorerBar != null && this.ExplorerBar.UseFlatBorder(this))
 					{
 						r.X += 1;
 						r.Height -= 1;
@@ -1049,7 +1049,7 @@ namespace Janus.Windows.ExplorerBar
 		public ExplorerBar ExplorerBar
 		{
 			// Null while the group is not in a collection, or when its collection has no bar.
-			get { return this.ls==null?null:this.ls.a();}
+			get { return this.ls==null?null:this.ls.Owner;}
 		}
 
 		/// <summary>

@@ -831,7 +831,7 @@ namespace Janus.Windows.ExplorerBar
                         // Inside an ExplorerBar group the container control is inset by one pixel
                         // on each side, so a 200 pixel wide item yields a control at X + 1 with
                         // width 198.
-                        if ((ExplorerBar != null) && (ExplorerBar.IsExplorerBarGroup(Group)))
+                        if ((ExplorerBar != null) && (ExplorerBar.UseFlatBorder(Group)))
                         {
                             r.X += 1;
                             r.Width -= 2;

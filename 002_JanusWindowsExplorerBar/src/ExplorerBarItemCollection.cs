@@ -51,8 +51,8 @@ namespace Janus.Windows.ExplorerBar
                 // its state is already wired to this collection while it deserializes. Writing to
                 // InnerList directly skips Add's ownership check and its change notification.
                 this.InnerList.Add(item);
-                item.no = this;
-                item.nt = index;
+                item.owner = this;
+                item.index = index;
                 index += 1;
                 value.DeserializeObject(item);
                 value = info[string.Concat(b.a("ᒲᓝᓎᓖ"), index)];
@@ -108,7 +108,7 @@ namespace Janus.Windows.ExplorerBar
                 try {
                     while (enumerator.MoveNext()) {
                         item = ((ExplorerBarItem)(enumerator.Current));
-                        item.no = null;
+                        item.owner = null;
                     }
                 }
                 finally {
@@ -133,7 +133,7 @@ namespace Janus.Windows.ExplorerBar
         public void Insert(int index, ExplorerBarItem item)
         {
             // An item may belong to only one collection at a time; adding an owned item throws.
-            if (item.no != null) {
+            if (item.owner != null) {
                 throw new System.InvalidOperationException();
             }
             {
@@ -142,12 +142,12 @@ namespace Janus.Windows.ExplorerBar
                 // Items at or after the insertion point move up by one, so that "nt" still matches
                 // the list index. For example, inserting at 1 into [A0, B1, C2] makes B2 and C3.
                 while (i < this.Count) {
-                    this[i].nt += 1;
+                    this[i].index += 1;
                     i += 1;
                 }
             }
-            item.nt = index;
-            item.no = this;
+            item.index = index;
+            item.owner = this;
             // An index outside 0..Count lets InnerList.Insert throw. By then the items after it
             // have already had their "nt" shifted.
             this.InnerList.Insert(index, item);
@@ -161,13 +161,13 @@ namespace Janus.Windows.ExplorerBar
                 int i;
                 // Relies on "nt" being accurate. Items after the removed one move down by one, so
                 // removing B from [A0, B1, C2] leaves C1.
-                i = (item.nt + 1);
+                i = (item.index + 1);
                 while (i < this.Count) {
-                    this[i].nt -= 1;
+                    this[i].index -= 1;
                     i += 1;
                 }
                 this.InnerList.Remove(item);
-                item.no = null;
+                item.owner = null;
                 this.NotifyItemsChanged();
             }
         }
@@ -246,28 +246,28 @@ namespace Janus.Windows.ExplorerBar
             if (!this.InnerList.Contains(item)) {
                 throw new System.InvalidOperationException();
             }
-            oldIndex = item.nt;
+            oldIndex = item.index;
             other = this[index];
             this.InnerList.RemoveAt(index);
             this.InnerList.Insert(index, item);
-            item.nt = index;
+            item.index = index;
             this.InnerList.RemoveAt(oldIndex);
             this.InnerList.Insert(oldIndex, other);
-            other.nt = oldIndex;
+            other.index = oldIndex;
             this.NotifyItemsChanged();
         }
         
         // Methods
         public void Add(ExplorerBarItem item)
         {
-            if (item.no != null) {
+            if (item.owner != null) {
                 throw new System.InvalidOperationException();
             }
             // The index is set before the item goes into the list, so it equals the new position,
             // Count - 1 after the add.
-            item.nt = this.Count;
+            item.index = this.Count;
             this.InnerList.Add(item);
-            item.no = this;
+            item.owner = this;
             this.NotifyItemsChanged();
         }
         
@@ -328,7 +328,7 @@ namespace Janus.Windows.ExplorerBar
                 try {
                     while (enumerator.MoveNext()) {
                         item = ((ExplorerBarItem)(enumerator.Current));
-                        item.ol = ItemState.Normal;
+                        item._state = ItemState.Normal;
                     }
                 }
                 finally {

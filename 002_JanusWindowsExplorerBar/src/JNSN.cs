@@ -167,7 +167,7 @@ namespace Janus.Windows.ExplorerBar
 				if(value != this.scrollBarType)
 				{
 					this.scrollBarType = value;
-					this.h();
+					this.RefreshScrollBar();
 				}
 			}
 		}
@@ -283,7 +283,7 @@ namespace Janus.Windows.ExplorerBar
 				this.Height = SystemInformation.HorizontalScrollBarHeight;
 				return;
 			}
-			this.h();
+			this.RefreshScrollBar();
 		}
 		
 		public int LargeChange
@@ -302,7 +302,7 @@ namespace Janus.Windows.ExplorerBar
 				if(value != this.largeChange)
 				{
 					this.largeChange = value;
-					this.h();
+					this.RefreshScrollBar();
 				}
 			}
 		}
@@ -323,7 +323,7 @@ namespace Janus.Windows.ExplorerBar
 						// Goes through Value so it is clamped and ValueChanged is raised.
 						this.Value = this.minimum;
 					}
-					this.h();
+					this.RefreshScrollBar();
 				}
 			}
 		}
@@ -344,7 +344,7 @@ namespace Janus.Windows.ExplorerBar
 					{
 						this.Value = this.MaximumValue;
 					}
-					this.h();
+					this.RefreshScrollBar();
 				}
 			}
 		}
@@ -412,14 +412,79 @@ namespace Janus.Windows.ExplorerBar
 			{
 				return;
 			}
-			if(scrollBarType == ScrollBarType.Horizontal) j();
-			else i();
+			if(scrollBarType == ScrollBarType.Horizontal) LayoutHorizontal();
+			else LayoutVertical();
 			base.Invalidate();
 			// Update paints at once, so the thumb follows a drag without waiting for the message
 			// queue.
 			base.Update();
 		}
 		
+		/// <summary>
+		/// Lays the five areas out from top to bottom: the up arrow, the page above the thumb, the
+		/// thumb, the page below it and the down arrow. The thumb's length is the page's share of
+		/// the range and its place the value's share of what is left of the track.
+		/// </summary>
+		private void LayoutVertical()
+		{
+			Rectangle r = base.ClientRectangle;
+			int arrow = Math.Min(SystemInformation.VerticalScrollBarArrowHeight, r.Height / 2);
+			Rectangle first = new Rectangle(r.Left, r.Top, r.Width, arrow);
+			Rectangle last = new Rectangle(r.Left, r.Bottom - arrow, r.Width, arrow);
+			int track = last.Top - first.Bottom;
+			int thumb, position;
+			this.MeasureThumb(track, SystemInformation.VerticalScrollBarThumbHeight, out thumb, out position);
+			Rectangle thumbBounds = new Rectangle(r.Left, first.Bottom + position, r.Width, thumb);
+			this.SetAreas(first, Rectangle.FromLTRB(r.Left, first.Bottom, r.Right, thumbBounds.Top), thumbBounds,
+				Rectangle.FromLTRB(r.Left, thumbBounds.Bottom, r.Right, last.Top), last);
+		}
+
+		/// <summary>
+		/// The same layout from left to right.
+		/// </summary>
+		private void LayoutHorizontal()
+		{
+			Rectangle r = base.ClientRectangle;
+			int arrow = Math.Min(SystemInformation.HorizontalScrollBarArrowWidth, r.Width / 2);
+			Rectangle first = new Rectangle(r.Left, r.Top, arrow, r.Height);
+			Rectangle last = new Rectangle(r.Right - arrow, r.Top, arrow, r.Height);
+			int track = last.Left - first.Right;
+			int thumb, position;
+			this.MeasureThumb(track, SystemInformation.HorizontalScrollBarThumbWidth, out thumb, out position);
+			Rectangle thumbBounds = new Rectangle(first.Right + position, r.Top, thumb, r.Height);
+			this.SetAreas(first, Rectangle.FromLTRB(first.Right, r.Top, thumbBounds.Left, r.Bottom), thumbBounds,
+				Rectangle.FromLTRB(thumbBounds.Right, r.Top, last.Left, r.Bottom), last);
+		}
+
+		private void MeasureThumb(int track, int minimumThumb, out int thumb, out int position)
+		{
+			long range = (long)this.maximum - this.minimum + 1;
+			long span = (long)this.MaximumValue - this.minimum;
+			thumb = range > 0 ? (int)Math.Min(track, (long)track * this.largeChange / range) : track;
+			thumb = Math.Max(thumb, Math.Min(track, minimumThumb));
+			position = span > 0 ? (int)((long)(track - thumb) * (this.currentValue - this.minimum) / span) : 0;
+		}
+
+		private void SetAreas(Rectangle firstArrow, Rectangle firstPage, Rectangle thumb, Rectangle lastPage, Rectangle lastArrow)
+		{
+			Rectangle[] bounds = new Rectangle[] { firstArrow, firstPage, thumb, lastPage, lastArrow };
+			bool enabled = base.Enabled && this.MaximumValue > this.minimum;
+			for (int i = 0; i < bounds.Length; i++)
+			{
+				this.areas[i].Bounds = bounds[i];
+				this.areas[i].AreaType = i == 2 ? ScrollAreaType.Thumb : (i == 0 || i == 4 ? ScrollAreaType.Arrow : ScrollAreaType.Page);
+				this.areas[i].Enabled = enabled && !bounds[i].IsEmpty;
+			}
+		}
+
+		/// <summary>
+		/// The bar tells its owner of a new value through ValueChanged.
+		/// </summary>
+		internal void AddScrollHandler(EventHandler handler)
+		{
+			this.ValueChanged += handler;
+		}
+
 		private void PaintPageArea(Graphics graphics, int areaIndex)
         {
 			ScrollArea area = this.areas[areaIndex];
@@ -432,24 +497,24 @@ namespace Janus.Windows.ExplorerBar
 				brush = null;
 				return;
 			}
-			graphics.FillRectangle(style.c(), area.Bounds);
+			graphics.FillRectangle(style.GetScrollBarBrush(), area.Bounds);
 		}
 		
 		private void PaintScrollBar(Graphics graphics)
         {
 			// The renderer is created per paint and released right after. If it cannot be used,
 			// painting falls back to classic.
-			if(style.c() && VisualRenderer.a(false))
+			if(style.GetUseFlatFocusRectangles() && VisualRenderer.UsesVisualStyles(false))
 			{
 				themeRenderer = new Janus.Windows.ExplorerBar.Internal.ThemeButtonRenderer();
-				if(themeRenderer.a())
+				if(themeRenderer.IsThemeOpen)
 				{
 					this.PaintThemed(graphics);
-					themeRenderer.ro();
+					themeRenderer.CloseTheme();
 					themeRenderer = null;
 					return;
 				}
-				themeRenderer.ro();
+				themeRenderer.CloseTheme();
 				themeRenderer = null;
 			}
 			this.PaintClassic(graphics);
@@ -474,28 +539,28 @@ namespace Janus.Windows.ExplorerBar
 			if (scrollBarType == ScrollBarType.Vertical)
 			{
 				scrollInfo = areas[0];
-				if(scrollInfo.Enabled) themeRenderer.a(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartOneFirstButton(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[4];
-				if(scrollInfo.Enabled) themeRenderer.b(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartOneSecondButton(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[2];
-				if(scrollInfo.Enabled && !isDisabled) themeRenderer.a(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed);
+				if(scrollInfo.Enabled && !isDisabled) themeRenderer.DrawPartsThreeAndNine(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed);
 				scrollInfo = areas[1];
-				if(scrollInfo.Enabled) themeRenderer.d(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartSix(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[3];
-				if(scrollInfo.Enabled) themeRenderer.c(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartSeven(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 			}
 			else
 			{
 				scrollInfo = areas[0];
-				if(scrollInfo.Enabled) themeRenderer.e(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartOneThirdButton(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[4];
-				if(scrollInfo.Enabled) themeRenderer.f(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartOneFourthButton(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[2];
-				if(scrollInfo.Enabled && !isDisabled) themeRenderer.b(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed);
+				if(scrollInfo.Enabled && !isDisabled) themeRenderer.DrawPartsTwoAndEight(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed);
 				scrollInfo = areas[1];
-				if(scrollInfo.Enabled) themeRenderer.h(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartFour(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 				scrollInfo = areas[3];
-				if(scrollInfo.Enabled) themeRenderer.g(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
+				if(scrollInfo.Enabled) themeRenderer.DrawPartFive(graphics, scrollInfo.Bounds, scrollInfo.Hot, scrollInfo.Pressed, isDisabled);
 			}
 			return true;
 		}
@@ -504,8 +569,8 @@ namespace Janus.Windows.ExplorerBar
 		private void PaintButtonArea(Graphics graphics, int areaIndex)
         {
 			ScrollArea area = this.areas[areaIndex];
-			style.a();
-			style.a();
+			style.UseFlatFocusRectangles();
+			style.UseFlatFocusRectangles();
 			if(!area.Enabled)
 			{
 				return;
@@ -516,27 +581,27 @@ namespace Janus.Windows.ExplorerBar
 			{
 				pressed = false;
 			}
-			style.a(graphics, area.Bounds, area.Hot, pressed);
+			style.DrawButton(graphics, area.Bounds, area.Hot, pressed);
 			switch(areaIndex)
 			{
 			case 0:
 				if(this.scrollBarType == ScrollBarType.Vertical)
 				{
-					style.a(graphics, area.Bounds, -1, area.Pressed, area.Hot, base.Enabled);
+					style.DrawScrollButton(graphics, area.Bounds, -1, area.Pressed, area.Hot, base.Enabled);
 				}
 				else
 				{
-					style.b(graphics, area.Bounds, -1, area.Pressed, area.Hot, base.Enabled);
+					style.DrawToolButtonArrow(graphics, area.Bounds, -1, area.Pressed, area.Hot, base.Enabled);
 				}
                 break;
 			case 4:
 				if(this.scrollBarType == ScrollBarType.Vertical)
 				{
-					style.a(graphics, area.Bounds, 1, area.Pressed, area.Hot, base.Enabled);
+					style.DrawScrollButton(graphics, area.Bounds, 1, area.Pressed, area.Hot, base.Enabled);
 				}
 				else
 				{
-					style.b(graphics, area.Bounds, 1, area.Pressed, area.Hot, base.Enabled);
+					style.DrawToolButtonArrow(graphics, area.Bounds, 1, area.Pressed, area.Hot, base.Enabled);
 				}
 				break;
 			}
@@ -760,7 +825,7 @@ namespace Janus.Windows.ExplorerBar
 
 		private void UpdateHotArea(bool clear, int x, int y)
         {
-			if(!this.style.d())
+			if(!this.style.DrawControlAsDisabled())
 			{
 				return;
 			}
@@ -812,7 +877,7 @@ namespace Janus.Windows.ExplorerBar
 				return;
 			}
 			this.areas[areaIndex].Hot = hot;
-			if( style != null && style.d())
+			if( style != null && style.DrawControlAsDisabled())
 			{
 				base.Invalidate(area.Bounds);
 				base.Update();
@@ -893,7 +958,7 @@ namespace Janus.Windows.ExplorerBar
 			// disabled.
 			this.SetHot(this.hotArea, false);
 			this.SetPressed(this.pressedArea, false);
-			this.h();
+			this.RefreshScrollBar();
 		}
 		
 		protected override void OnVisibleChanged(EventArgs e)

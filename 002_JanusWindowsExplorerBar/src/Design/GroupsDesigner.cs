@@ -370,12 +370,12 @@ namespace Janus.Windows.ExplorerBar.Design
             ExplorerBarGroupCollection gs = new ExplorerBarGroupCollection(this.explorerBar);
             foreach (ExplorerBarGroup g in this.explorerBar.Groups)
             {
-                ExplorerBarGroup g1 = g.Clone();
+                ExplorerBarGroup g1 = g.se();
                 // Items are cloned and re-added one by one, so each copied group holds its own
                 // item objects.
                 foreach (ExplorerBarItem item in g.Items)
                 {
-                    ExplorerBarItem NewItem = item.Clone();
+                    ExplorerBarItem NewItem = item.se();
                     g1.Items.Add(NewItem);
                 }
                 gs.Add(g1);
@@ -588,7 +588,7 @@ namespace Janus.Windows.ExplorerBar.Design
                         // number matches its position.
                         itemsNode = new TreeNode("(" + this.groups.Nodes.Count + ") " + group.Key, 12, 12);
                         itemsNode.Tag = group;
-                        group.Collection = (ExplorerBarGroupCollection)this.groups.Tag;
+                        group.ls = (ExplorerBarGroupCollection)this.groups.Tag;
                         this.groups.Nodes.Add(itemsNode);
                         this.itemsView.SelectedNode = itemsNode;
                         // Every group node must get its "Items" child, because SetGroups reads
@@ -666,7 +666,7 @@ namespace Janus.Windows.ExplorerBar.Design
             {
                 ExplorerBarGroup group = (ExplorerBarGroup)this.groups.Nodes[i].Tag;
                 // Each group's Collection is cleared before it is added back through AddRange.
-                group.Collection = null;
+                group.ls = null;
                 // Relies on the "Items" node being the first child of each group node.
                 TreeNode itemsNode = this.groups.Nodes[i].Nodes[0];
                 this.SetItems(itemsNode, group);
@@ -694,7 +694,7 @@ namespace Janus.Windows.ExplorerBar.Design
                     {
                         if (g.ContainerControl != null && g.ContainerControl.Equals(c))
                         {
-                            c.Owner = g;
+                            c.group = g;
                             found = false;
                             break;
                         }
@@ -719,7 +719,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 for (int i = 0; i < n.Nodes.Count; i++)
                 {
                     ExplorerBarItem item =(ExplorerBarItem) n.Nodes[i].Tag;
-                    item.Owner = null;
+                    item.owner = null;
                     valueItems[i] = item;
                 }
                 // Items is cleared before AddRange, so the tree becomes the only source of the
@@ -733,7 +733,7 @@ namespace Janus.Windows.ExplorerBar.Design
         {
             foreach (ExplorerBarItem item in group.Items)
             {
-                if (item.Owner == null)
+                if (item.owner == null)
                     group.Items.Remove(item);
             }
         }
@@ -745,7 +745,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 ExplorerBarGroup g = (ExplorerBarGroup)n.Tag;
                 // A null Collection marks a group that SetGroups has detached; such a group is
                 // removed from the live bar.
-                if (g.Collection == null)
+                if (g.ls == null)
                 {
                     this.explorerBar.Groups.Remove(g);
                 }
@@ -805,7 +805,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 {
                     keys.Add(nn.Tag);
                 }
-                item.Owner = (ExplorerBarItemCollection)nodes.Tag;
+                item.owner = (ExplorerBarItemCollection)nodes.Tag;
                 item.Key = this.GetNewKey(typeof(ExplorerBarItem), "Item", 1, keys);
 
                 itemsNode = new TreeNode("(" + nodes.Nodes.Count + ") " + item.Key, 14, 14);
