@@ -1,11 +1,12 @@
 // Stands in for the Janus command bars' UIContextMenu: a ContextMenuStrip that shows its commands
 // and raises CommandClick with the clicked command.
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace Janus.Windows.UI.CommandBars
 {
-    public class UIContextMenu : ContextMenuStrip
+    public class UIContextMenu : ContextMenuStrip, ISupportInitialize
     {
         public UIContextMenu()
         {
@@ -16,6 +17,14 @@ namespace Janus.Windows.UI.CommandBars
         public event CommandEventHandler CommandClick;
 
         public UICommandCollection Commands { get; }
+
+        public void BeginInit()
+        {
+        }
+
+        public void EndInit()
+        {
+        }
 
         // Opens at the mouse pointer over control.
         public void Show(Control control)

@@ -107,14 +107,21 @@ namespace Janus.Windows.EditControls
             SelectedItemChanged?.Invoke(this, e);
         }
 
+        // A read-only combo keeps its selection: keys (but Tab) and the wheel do not reach it.
         protected override void OnKeyDown(KeyEventArgs e)
         {
-            base.OnKeyDown(e);
             if (ReadOnly && e.KeyCode != Keys.Tab)
             {
                 e.Handled = true;
                 e.SuppressKeyPress = true;
+                return;
             }
+            base.OnKeyDown(e);
+        }
+
+        protected override void OnMouseWheel(MouseEventArgs e)
+        {
+            if (!ReadOnly) base.OnMouseWheel(e);
         }
 
         protected override void OnKeyPress(KeyPressEventArgs e)

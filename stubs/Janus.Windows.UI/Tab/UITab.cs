@@ -102,7 +102,13 @@ namespace Janus.Windows.UI.Tab
             if (arranging) return;
             if (SelectedTab != null) SelectedTab.Visible = true;
             base.OnSelectedIndexChanged(e);
-            if (SelectedTab == raisedFor) return;
+            RaiseSelectedTabChanged();
+        }
+
+        // Raised once for each page that becomes the selected one.
+        internal void RaiseSelectedTabChanged()
+        {
+            if (SelectedTab == null || SelectedTab == raisedFor) return;
             raisedFor = SelectedTab;
             SelectedTabChanged?.Invoke(this, new TabEventArgs(SelectedTab));
         }
@@ -171,7 +177,12 @@ namespace Janus.Windows.UI.Tab
         public bool TabVisible
         {
             get { return tabVisible; }
-            set { tabVisible = value; Tab?.ShowPageTabs(); }
+            set
+            {
+                tabVisible = value;
+                Tab?.ShowPageTabs();
+                Tab?.RaiseSelectedTabChanged();
+            }
         }
 
         internal UITab Tab { get; set; }
