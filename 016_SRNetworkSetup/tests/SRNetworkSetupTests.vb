@@ -3,12 +3,10 @@ Imports Xunit
 Imports SRNetworkSetup
 
 Public Class SRNetworkSetupTests
-    <Fact>
-    Public Sub ManualSetupWritesTheConfigAndTheNetworkServerKeyThatZallaLixReads()
-        Dim loc As String = Path.Combine(Path.GetTempPath(), "SRNetworkSetupTests" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(loc)
-        Dim before As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DrataBex\TalneVio\Database", "NetworkServer", Nothing))
-        ' Plays the user: picks a folder without SRConfig.xml, then enters the server settings.
+    ' Plays the user of manualsetup: picks loc, notes the server the settings window shows, enters the
+    ' password, and the server and login where they are empty.
+    Private Shared Function RunManualSetup(ByVal loc As String, ByVal password As String) As String
+        Dim shown As String = Nothing
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
             Sub()
@@ -16,9 +14,10 @@ Public Class SRNetworkSetupTests
                     If TypeOf f Is BrowseFolder Then
                         f.Controls("txtNetworkLocation").Text = loc
                     ElseIf TypeOf f Is frmSQLServerAdvanced Then
-                        f.Controls("txtServer").Text = "127.0.0.1,1433"
-                        f.Controls("txtLogin").Text = "sa"
-                        f.Controls("txtPassword").Text = "secret"
+                        shown = f.Controls("txtServer").Text
+                        If shown = "" Then f.Controls("txtServer").Text = "127.0.0.1,1433"
+                        If f.Controls("txtLogin").Text = "" Then f.Controls("txtLogin").Text = "sa"
+                        f.Controls("txtPassword").Text = password
                     Else
                         Continue For
                     End If
@@ -27,9 +26,18 @@ Public Class SRNetworkSetupTests
                 Next
             End Sub
         timer.Start()
+        SRNetworkSetupApp.Main({"manualsetup"})
+        timer.Stop()
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub ManualSetupWritesAndThenUpdatesTheConfigAndTheKeyThatZallaLixReads()
+        Dim loc As String = Path.Combine(Path.GetTempPath(), "SRNetworkSetupTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(loc)
+        Dim before As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DrataBex\TalneVio\Database", "NetworkServer", Nothing))
         Try
-            SRNetworkSetupApp.Main({"manualsetup"})
-            timer.Stop()
+            Assert.Equal("", RunManualSetup(loc, "secret"))
 
             ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath = (New RalneTo.SRCRegEdit("DrataBex", "TalneVio")).RegistryReadNetworkServer()
             Assert.Equal(loc & "\", ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath)
@@ -37,6 +45,11 @@ Public Class SRNetworkSetupTests
             Assert.Equal("sa", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Login", True, True))
             Assert.Equal("secret", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Password", True, True))
             Assert.Equal("RealEstate2002", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Database", True, True))
+
+            ' Run again on the same folder: the window shows the saved settings and only the password changes.
+            Assert.Equal("127.0.0.1,1433", RunManualSetup(loc, "changed"))
+            Assert.Equal("changed", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Password", True, True))
+            Assert.Equal("127.0.0.1,1433", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True))
         Finally
             If before IsNot Nothing Then Call (New RegistryFunctions).RegistryWriteKey("Database", "NetworkServer", before, False)
         End Try
