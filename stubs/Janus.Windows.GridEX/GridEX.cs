@@ -42,7 +42,27 @@ namespace Janus.Windows.GridEX
             view.CellContentClick += View_CellContentClick;
             view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit); };
             view.CellFormatting += View_CellFormatting;
-            view.RowPrePaint += (s, e) => { if (e.RowIndex >= 0 && e.RowIndex < rows.Count) OnFormattingRow(new RowLoadEventArgs(rows[e.RowIndex])); };
+            view.RowPrePaint += (s, e) =>
+            {
+                if (e.RowIndex < 0 || e.RowIndex >= rows.Count || rows[e.RowIndex].formatted) return;
+                rows[e.RowIndex].formatted = true;
+                OnFormattingRow(new RowLoadEventArgs(rows[e.RowIndex]));
+            };
+            view.CellPainting += (s, e) =>
+            {
+                // A group header row shows only its caption, drawn across the row in RowPostPaint.
+                if (e.RowIndex < 0 || e.ColumnIndex < 0 || e.RowIndex >= rows.Count || rows[e.RowIndex].RowType != RowType.GroupHeader) return;
+                e.PaintBackground(e.CellBounds, false);
+                e.Handled = true;
+            };
+            view.RowPostPaint += (s, e) =>
+            {
+                if (e.RowIndex >= rows.Count || rows[e.RowIndex].RowType != RowType.GroupHeader) return;
+                var b = e.RowBounds; int left = view.RowHeadersVisible ? view.RowHeadersWidth : 0;
+                using (var bold = new Font(Font, FontStyle.Bold))
+                    TextRenderer.DrawText(e.Graphics, rows[e.RowIndex].GroupCaption, bold, new Rectangle(b.Left + left + 2, b.Top, b.Width - left - 2, b.Height),
+                        SystemColors.ControlText, TextFormatFlags.VerticalCenter | TextFormatFlags.Left | TextFormatFlags.EndEllipsis);
+            };
             view.SelectionChanged += View_SelectionChanged;
             view.ColumnHeaderMouseClick += View_ColumnHeaderMouseClick;
             view.RowValidated += (s, e) => { if (e.RowIndex < rows.Count && rows[e.RowIndex].pending != null) CommitNewRecord(); };
@@ -137,7 +157,7 @@ namespace Janus.Windows.GridEX
 
         private void List_ListChanged(object sender, ListChangedEventArgs e)
         {
-            if (e.ListChangedType == ListChangedType.ItemChanged) { view.Invalidate(); return; }
+            if (e.ListChangedType == ListChangedType.ItemChanged) { foreach (var r in rows) r.formatted = false; view.Invalidate(); return; }
             if (e.ListChangedType == ListChangedType.PropertyDescriptorAdded || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted
                 || e.ListChangedType == ListChangedType.PropertyDescriptorChanged)
                 props = ListBindingHelper.GetListItemProperties(list);
@@ -275,7 +295,7 @@ namespace Janus.Windows.GridEX
                 {
                     DataGridViewColumn dc;
                     if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
-                    else if (c.ColumnType == ColumnType.Image) dc = new DataGridViewImageColumn { ValuesAreIcons = false };
+                    else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
                     else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
                     else if (c.ButtonStyle == ButtonStyle.ButtonCell) dc = new DataGridViewButtonColumn { Text = c.ButtonText, UseColumnTextForButtonValue = c.ButtonText.Length > 0 };
                     else if (c.HasValueList && (c.EditType == EditType.DropDownList || c.EditType == EditType.Combo))
@@ -448,7 +468,12 @@ namespace Janus.Windows.GridEX
             if (col == null) return;
             if (row.RowType == RowType.GroupHeader) { e.Value = e.ColumnIndex == 0 ? row.GroupCaption : null; return; }
             var cell = row.Cells[col];
-            if (col.ColumnType == ColumnType.Image) { e.Value = cell.Image ?? cell.Value as Image; return; }
+            if (col.ColumnType == ColumnType.Image)
+            {
+                e.Value = cell.Image ?? cell.Value as Image
+                    ?? (col.ImageIndex >= 0 && ExternalImageList != null && col.ImageIndex < ExternalImageList.Images.Count ? ExternalImageList.Images[col.ImageIndex] : null);
+                return;
+            }
             var value = cell.Value;
             if (view.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn)
                 e.Value = value is bool b ? b : !(value == null || value is DBNull) && Convert.ToBoolean(value);

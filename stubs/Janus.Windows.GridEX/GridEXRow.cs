@@ -13,6 +13,7 @@ namespace Janus.Windows.GridEX
     {
         internal readonly GridEX grid;
         internal Dictionary<string, object> pending; // values typed into the new-record row
+        internal bool formatted; // FormattingRow has been raised for the row as it now stands
         internal GridEXRow(GridEX grid, RowType type, object dataRow)
         {
             this.grid = grid; RowType = type; DataRow = dataRow; Cells = new GridEXCellCollection(this);

@@ -148,6 +148,8 @@ namespace Janus.Windows.GridEX
         /// <summary>Value stored when the cell is left empty.</summary>
         public object EmptyStringValue { get; set; }
         public string InputMask { get; set; } = "";
+        /// <summary>Image of ExternalImageList shown in an image column's cells that have none of their own.</summary>
+        public int ImageIndex { get; set; } = -1;
         private Type type;
         /// <summary>Data type of the column: as set, else the bound field's.</summary>
         public Type Type
