@@ -154,8 +154,19 @@ namespace Janus.Windows.ExplorerBar
 		{
 			if (parent != null)
 			{
-				parent.SetIndex();
+				parent.RefreshLayout();
 			}
+		}
+		/// <summary>
+		/// A group in a bar is expanded or collapsed by the bar, which raises the events and lays the
+		/// groups out again; without a bar only the flag changes.
+		/// </summary>
+		internal void ToggleExpanded(ExplorerBarGroup group)
+		{
+			if (parent != null)
+				parent.ToggleGroupExpanded(group);
+			else
+				group.c(!group.Expanded);
 		}
 		internal void InvalidateDraw()
 		{

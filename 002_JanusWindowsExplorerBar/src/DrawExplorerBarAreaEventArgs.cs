@@ -97,7 +97,7 @@ namespace Janus.Windows.ExplorerBar
                 // arguments.
                 if (foreBrush == null)
                 {
-                    foreBrush = explorer.GetForeBrush((ExplorerArea)context, itemDrawn);
+                    foreBrush = explorer.GetForeColorBrush((ExplorerArea)context, itemDrawn);
                 }
                 return foreBrush;
             }

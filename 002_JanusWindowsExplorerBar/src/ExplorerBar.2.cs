@@ -50,7 +50,6 @@ namespace Janus.Windows.ExplorerBar
 		private int columnSeparation;
 		private bool useMnemonic;
 		private VisualRenderer themeBuilder;
-		private BackgroundThemeStyle backgroundThemeStyle;
 		private bool enableWindowsThemes;
 
 		#endregion
@@ -74,13 +73,13 @@ namespace Janus.Windows.ExplorerBar
 		{
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
 			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.GroupsFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒲᓝᓎᓖᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒼᓙᓎᓌᓒᓊᓕᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverSpecialGroupFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.ItemsFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒼᓙᓎᓌᓒᓊᓕᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.SpecialGroupsFormatStyle);
-			this.DeserializeFormatStyle(reader, StringDecoder.Decode("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.BackgroundFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.GroupsFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒲᓝᓎᓖᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒼᓙᓎᓌᓒᓊᓕᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverSpecialGroupFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.ItemsFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒼᓙᓎᓌᓒᓊᓕᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.SpecialGroupsFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.BackgroundFormatStyle);
 
 			// The setter turns Default into Standard and throws InvalidEnumArgumentException for
 			// undefined values.
@@ -139,7 +138,7 @@ namespace Janus.Windows.ExplorerBar
         /// <param name="writer">The writer used to save the layout.</param>
         internal void SaveLayout(JanusLayoutWriter writer)
         {
-            this.SaveAux(writer);
+            this.Serialize(writer);
         }
 
         /// <summary>
@@ -231,7 +230,7 @@ namespace Janus.Windows.ExplorerBar
 					try
 					{
 						// Set the current license context to a nonrestrictive context
-						LicenseManager.CurrentContext = new LicFileLicenseContext();
+						LicenseManager.CurrentContext = new RuntimeLicenseContext();
 						// Locking the context with licenseLockKey stops other code from replacing
 						// it while Validate runs.
 						LicenseManager.LockContext(this.licenseLockKey);
@@ -303,7 +302,7 @@ namespace Janus.Windows.ExplorerBar
 			// A style already carrying this visual style is left alone, so its properties are not
 			// reset again.
 			if (e.AppliedVisualStyle != visualStyle)
-				e.ApplyDefaultProperties(visualStyle);
+				e.ApplyVisualStyle(visualStyle);
 		}
 
         /// <summary>
@@ -362,7 +361,7 @@ namespace Janus.Windows.ExplorerBar
 			this.itemsMeasured = false;
 
 			// Update.
-			this.Update(null);
+			this.Update();
 			this.Invalidate(true);
 		}
 
@@ -379,14 +378,14 @@ namespace Janus.Windows.ExplorerBar
 			int gh;
 
 			// Compute style.
-			ExplorerBarFormatStyle formatStyle = mainStyle.GetEffectiveStyle(group.FormatStyle);
+			ExplorerBarFormatStyle formatStyle = mainStyle.Merge(group.FormatStyle);
 			// A focused header is measured with the hover style merged in, because that style may
 			// change the font and so the height.
 			if ((group.State & ItemState.Focus) != 0)
-				formatStyle = formatStyle.GetEffectiveStyle(this.hoverGroupFormatStyle);
+				formatStyle = formatStyle.Merge(this.hoverGroupFormatStyle);
 
 			// Default value.
-			Font font = formatStyle.GetEffectiveFont(this.Font);
+			Font font = formatStyle.GetFont(this.Font);
 			// Example: a font 15.6 px high gives 15, so the header is 22 px in Office2003 and 27
 			// px otherwise.
 			gh = (int)font.GetHeight(g);
@@ -456,7 +455,7 @@ namespace Janus.Windows.ExplorerBar
 			Size iconSize = this.GetItemIconSize(item);
 			int iconHeight = iconSize.Height;
 			// A centred image does not share the row with the text, so it takes no width.
-			if (item.ImageAlignment != Alignment.Center && this.GetItemImage(item) != null)
+			if (item.ImageAlignment != Alignment.Center && this.SelectImage(item) != null)
 				itemWidth -= iconSize.Width;
 
 			// Compute size.
@@ -476,7 +475,7 @@ namespace Janus.Windows.ExplorerBar
 				strFormat.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 
 				// Get font.
-				Font font = style.GetEffectiveFont(this.Font);
+				Font font = style.GetFont(this.Font);
 
 				// Example: width 120 with the scroll bar gives 118, an indent of 10 gives 108, and
 				// a 16 px side icon leaves 92. That is at least 30, so a WordWrap item is measured
@@ -544,7 +543,7 @@ namespace Janus.Windows.ExplorerBar
 				return false;
 		}
 
-        private void DrawBackground(Graphics g, Rectangle rect, int alpha)
+        internal void DrawBackground(Graphics g, Rectangle rect, int alpha)
 		{
 			Brush brush = null;
 
@@ -560,7 +559,7 @@ namespace Janus.Windows.ExplorerBar
 					this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 
 				// Draw.
-                switch (this.backgroundThemeStyle)
+                switch (this.backgroundTheme)
 				{
                     case Janus.Windows.ExplorerBar.BackgroundThemeStyle.GroupHeader:
                         // Gradients span innerBounds while only rect is filled, so partial
@@ -616,7 +615,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.themeBuilder == null)
 					this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
 
-				this.DrawThemeBackground(g,
+				this.DrawControlBackground(g,
 					this.BackgroundThemeStyle,
 					this.innerBounds,
 					rect,
@@ -646,21 +645,21 @@ namespace Janus.Windows.ExplorerBar
                 switch (this.imageDrawMode)
 				{
                     case ImageDrawMode.Centered:
-                        this.DrawCentered(g, this.BackgroundImage, this.ClientRectangle, rect);
+                        this.DrawCenteredImage(g, this.BackgroundImage, this.ClientRectangle, rect);
 						break;
 
                     case ImageDrawMode.Stretched:
-                        DrawStretched(g, this.BackgroundImage, this.ClientRectangle, rect);
+                        DrawStretchedImage(g, this.BackgroundImage, this.ClientRectangle, rect);
 						break;
 
                     case ImageDrawMode.Tiled:
-						this.DrawTiled(g, this.BackgroundImage, this.innerBounds, rect);
+						this.DrawTiledImage(g, this.BackgroundImage, this.innerBounds, rect);
 						break;
 				}
 			}
 
 			// Draw watermark image.
-            this.WatermarkImage.Draw(g, rect);
+            this.WatermarkImage.RenderImage(g, rect);
 		}
 
 		private void ComputeInnerBounds()
@@ -798,10 +797,10 @@ namespace Janus.Windows.ExplorerBar
                     {
                         this.SetStyle(ControlStyles.Selectable, false);
 
-                        if (this.GetSelectedGroup() != null)
-                            this.SelectGroup(null);
-                        if (this.GetSelectedItem() != null)
-                            this.SelectItem(null);
+                        if (this.activeGroup != null)
+                            this.SetActiveGroup(null);
+                        if (this.activeItem != null)
+                            this.SetActiveItem(null);
                     }
                     else
                         this.SetStyle(ControlStyles.Selectable, true);
@@ -830,7 +829,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     this.visualStyle = value;
                     // Visual styles are updated before the apply call remeasures and repaints.
-                    this.UpdateVisualStyles();
+                    this.InitColors();
                     this.ApplyVisualStyle();
                 }
             }
@@ -933,7 +932,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     this.flatBorderColor = value;
                     // The scroll bar's border uses the same colour.
-                    this.ScrollBarStyle.SetBorderColor(this.flatBorderColor);
+                    this.ScrollBarStyle.SetScrollBarFrameColor(this.flatBorderColor);
                     this.Invalidate(true);
                 }
             }

@@ -36,7 +36,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 // The themed path is used only when the background area is themed and a theme
                 // style is chosen. BackgroundFormatStyle is not used then.
-                if (this.IsVisualStyleAreas(ThemedArea.Background) && this.BackgroundThemeStyle != BackgroundThemeStyle.None)
+                if (this.IsThemedArea(ThemedArea.Background) && this.BackgroundThemeStyle != BackgroundThemeStyle.None)
                 {
                     // The themed gradient brush is built on first use from the first three images
                     // of themeImages and shared with the border code below, so themeImages must hold at least three
@@ -49,11 +49,11 @@ namespace Janus.Windows.ExplorerBar
                 {
                     // Whatever brush is held at the end of the method is disposed there, so the
                     // brush returned by Background is owned by this method.
-                    brush = this.backgroundFormatStyle.Background(this.ClientRectangle);
+                    brush = this.backgroundFormatStyle.GetBackgroundBrush(this.ClientRectangle);
                     if (brush != null)
                     {
                         g.FillRectangle(brush, view);
-                        backgroundFormatStyle.Unfade();
+                        backgroundFormatStyle.ReleaseBackgroundBrush();
                     }
                 }
             } catch
@@ -88,9 +88,9 @@ namespace Janus.Windows.ExplorerBar
 			{
 				Rectangle rect=this.ClientRectangle;
                 // draw the border
-				this.VampreBorders();
+				this.ComputeInnerBounds();
 				// A Flat border is always drawn plainly, even when the border area is themed.
-				if (!this.IsVisualStyleAreas(ThemedArea.Border) || this.BorderStyle == BorderStyle.Flat)
+				if (!this.IsThemedArea(ThemedArea.Border) || this.BorderStyle == BorderStyle.Flat)
 				{
 					Color col=backgroundFormatStyle.BackColor;
                               
@@ -112,7 +112,7 @@ namespace Janus.Windows.ExplorerBar
 					}
 					else
 					{
-						this.innerBounds = JNSL.DrawBorder(g,this.themeBuilder.Gradient ,rect);
+						this.innerBounds = JNSL.DrawBorder(g,this.themeBuilder.BorderPen ,rect);
 						this.innerBounds = JNSL.DrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
 					}
 				}
@@ -120,7 +120,7 @@ namespace Janus.Windows.ExplorerBar
 
             // Painted last so it lies over the background image and the border. When paintBorder
             // is false, innerBounds keeps the value from an earlier call.
-            WatermarkImage.Paint(g, this.innerBounds);
+            WatermarkImage.RenderImage(g, this.innerBounds);
 			
 			if (brush!= null)
 			{
@@ -247,7 +247,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.imageSize!=value)
 				{
 					this.imageSize=value;
-					ResetLayout();
+					RefreshLayout();
 				}
 			}
 		}
@@ -322,7 +322,7 @@ namespace Janus.Windows.ExplorerBar
             if (this.backgroundFormatStyle.ShouldSerialize())
             {
                 this.backgroundFormatStyle.Reset();
-                ResetLayout();
+                RefreshLayout();
             }
         }
 
@@ -355,7 +355,7 @@ namespace Janus.Windows.ExplorerBar
             if (this.groupsFormatStyle.ShouldSerialize())
             {
                 this.groupsFormatStyle.Reset();
-                ResetLayout();
+                RefreshLayout();
             }
         }
 
@@ -388,7 +388,7 @@ namespace Janus.Windows.ExplorerBar
             if (this.specialGroupsFormatStyle.ShouldSerialize())
             {
                 this.specialGroupsFormatStyle.Reset();
-                ResetLayout();
+                RefreshLayout();
             }
         }
 
@@ -424,7 +424,7 @@ namespace Janus.Windows.ExplorerBar
                 // Items use a Blend of 0.55 after a reset. It is assigned after Reset() so that
                 // Reset cannot replace it.
                 this.itemsFormatStyle.Blend = 0.55f;
-                ResetLayout();
+                RefreshLayout();
             }
         }
 
@@ -489,7 +489,7 @@ namespace Janus.Windows.ExplorerBar
                 if (this.useMnemonic != value)
                 {
                     this.useMnemonic = value;
-                    ResetLayout();
+                    RefreshLayout();
                 }
             }
         }
@@ -514,10 +514,10 @@ namespace Janus.Windows.ExplorerBar
                 if (this.selectedItem != value)
                 {
                     if (this.selectedItem != null)
-                        this.selectedItem._Selected = false;
+                        this.selectedItem.isSelected = false;
                     this.selectedItem = value;
                     if (this.selectedItem != null)
-                        this.selectedItem._Selected = true;
+                        this.selectedItem.isSelected = true;
                     Invalidate();
                 }
             }
@@ -630,7 +630,7 @@ namespace Janus.Windows.ExplorerBar
                     this.columnSeparation = value;
                     // Relayout is skipped unless this.columns is above 1.
                     if (this.columns > 1)
-                        ResetLayout();
+                        RefreshLayout();
                 }
             }
         }
@@ -647,7 +647,7 @@ namespace Janus.Windows.ExplorerBar
                 if (this.groupSeparation != value)
                 {
                     this.groupSeparation = value;
-                    ResetLayout();
+                    RefreshLayout();
                 }
             }
         }
@@ -664,7 +664,7 @@ namespace Janus.Windows.ExplorerBar
                 if (this.leftMargin != value)
                 {
                     this.leftMargin = value;
-                    ResetLayout();
+                    RefreshLayout();
                 }
             }
         }
@@ -681,7 +681,7 @@ namespace Janus.Windows.ExplorerBar
                 if (this.rightMargin != value)
                 {
                     this.rightMargin = value;
-                    ResetLayout();
+                    RefreshLayout();
                 }
             }
         }
@@ -698,7 +698,7 @@ namespace Janus.Windows.ExplorerBar
                 if (this.topMargin != value)
                 {
                     this.topMargin = value;
-                    ResetLayout();
+                    RefreshLayout();
                 }
             }
         }
@@ -785,10 +785,10 @@ namespace Janus.Windows.ExplorerBar
                             it.BoundsInternal = r;
                         }
                     }
-                    r = gr.HeaderFullBounds;
+                    r = gr.ContainerBounds;
                     r.Width += dif;
                     r.X += dif1;
-                    gr.HeaderFullBounds = r;
+                    gr.ContainerBounds = r;
                 }
             }
             this.Invalidate(true);
@@ -808,7 +808,7 @@ namespace Janus.Windows.ExplorerBar
 
             // The bottom check uses HeaderFullBounds; when that is empty the header bounds are
             // used instead.
-            Rectangle rec = group.HeaderFullBounds;
+            Rectangle rec = group.ContainerBounds;
             if (rec.IsEmpty) rec = group.HeaderBounds;
 
             // Counts how many 8-pixel scroller steps bring the header top down to innerBounds.Top. Example:
@@ -824,7 +824,7 @@ namespace Janus.Windows.ExplorerBar
                     offs--;
                 }
                 scrollPosition = offs;
-                this.ResetLayout();
+                this.RefreshLayout();
             }
             else if (rec.Bottom > innerBounds.Bottom)
             {
@@ -838,7 +838,7 @@ namespace Janus.Windows.ExplorerBar
                     offs++;
                 }
                 scrollPosition = offs;
-                this.ResetLayout();
+                this.RefreshLayout();
             }
         }
         /// <summary>
@@ -871,7 +871,7 @@ namespace Janus.Windows.ExplorerBar
                     offs--;
                 }
                 scrollPosition = offs;
-                this.ResetLayout();
+                this.RefreshLayout();
             }
             else if (item.Bounds.Bottom > innerBounds.Bottom)
             {
@@ -883,7 +883,7 @@ namespace Janus.Windows.ExplorerBar
                     offs++;
                 }
                 scrollPosition = offs;
-                this.ResetLayout();
+                this.RefreshLayout();
             }
         }
         /// <summary>
@@ -971,9 +971,9 @@ namespace Janus.Windows.ExplorerBar
                             it.BoundsInternal = r;
                         }
                     }
-                    r = gr.HeaderFullBounds;
+                    r = gr.ContainerBounds;
                     r.Y += difference;
-                    gr.HeaderFullBounds = r;
+                    gr.ContainerBounds = r;
                 }
             }
             this.Invalidate(true);
@@ -981,7 +981,7 @@ namespace Janus.Windows.ExplorerBar
 
         internal void DrawGroupTopularea(Graphics g, Janus.Windows.ExplorerBar.ExplorerBarGroup gr)
         {
-            g.FillRectangle(SystemBrushes.Control, gr.HeaderFullBounds);
+            g.FillRectangle(SystemBrushes.Control, gr.ContainerBounds);
         }
 
 		/// <summary>
@@ -1110,7 +1110,7 @@ namespace Janus.Windows.ExplorerBar
                 }
             }
             // Unlike the item overload, every path ends with a relayout, removal included.
-            ResetLayout();
+            RefreshLayout();
         }
 
         /// <summary>
@@ -1131,11 +1131,11 @@ namespace Janus.Windows.ExplorerBar
             if (this.activeItem != null)
             {
                 // The embedded container first gets the chance to move focus backward among its
-                // own controls. If it does, the bar focus is left unchanged. HostContainer must be
+                // own controls. If it does, the bar focus is left unchanged. Form must be
                 // a ContainerControl for this cast.
                 if (activeItem.ContainerControl != null)
                 {
-                    Control back = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    Control back = GetActiveControl(((ContainerControl)Form).ActiveControl);
                     if (activeItem.ContainerControl.SelectNextControl(back, false, true, true, false))
                         return false;
                 }
@@ -1150,7 +1150,7 @@ namespace Janus.Windows.ExplorerBar
 
                 if (activeGroup.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
                     if(activeGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
                         return false;
                 }
@@ -1165,7 +1165,7 @@ namespace Janus.Windows.ExplorerBar
                     for (int i = itemindex; i >= 0; i--)
                     {
                         ExplorerBarItem it = groupindex.Items[i];
-                        if (it.ItemType == ExplorerBarItemType.Item || it.Container)
+                        if (it.ItemType == ItemType.LinkButton || it.Container)
                         {
                             if (it.Enabled && it.Visible)
                             {
@@ -1192,7 +1192,7 @@ namespace Janus.Windows.ExplorerBar
                             for (int il = gr.Items.Count - 1; il >= 0; il--)
                             {
                                 ExplorerBarItem it = gr.Items[il];
-                                if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                                if (it.Container || it.ItemType == ItemType.LinkButton)
                                 {
                                     if (it.Enabled && it.Visible)
                                     {
@@ -1219,7 +1219,7 @@ namespace Janus.Windows.ExplorerBar
                                 for (int il = gr.Items.Count - 1; il >= 0; il--)
                                 {
                                     ExplorerBarItem it = gr.Items[il];
-                                    if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                                    if (it.Container || it.ItemType == ItemType.LinkButton)
                                     {
                                         if (it.Enabled && it.Visible)
                                         {
@@ -1256,7 +1256,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 if (activeItem.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
                     // Returns true when the embedded container moved focus among its own controls.
                     if (activeItem.ContainerControl.SelectNextControl(old, true, true, true, false))
                         return true;
@@ -1269,7 +1269,7 @@ namespace Janus.Windows.ExplorerBar
                 groupindex = this.activeGroup;
                 if (activeGroup.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)HostContainer).ActiveControl);
+                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
                     if (activeGroup.ContainerControl.SelectNextControl(old, true, true, true, false)) return true;
                 }
             }
@@ -1283,7 +1283,7 @@ namespace Janus.Windows.ExplorerBar
                     for (int i = itemindex; i < groupindex.Items.Count; i++)
                     {
                         ExplorerBarItem it = groupindex.Items[i];
-                        if (it.Container || it.ItemType == ExplorerBarItemType.Item)
+                        if (it.Container || it.ItemType == ItemType.LinkButton)
                         {
                             if (it.Enabled && it.Visible)
                             {

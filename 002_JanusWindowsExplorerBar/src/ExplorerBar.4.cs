@@ -25,8 +25,8 @@ namespace Janus.Windows.ExplorerBar
                 ExplorerBarContainerControl c = (ExplorerBarContainerControl)e.Control;
 
                 // Removes the focus handlers attached in OnControlAdded.
-                c.Enter -= new EventHandler(containerControl_Enter);
-                c.Leave -= new EventHandler(containerControl_Leave);
+                c.Enter -= new EventHandler(ContainerControl_OnGotFocus);
+                c.Leave -= new EventHandler(ContainerControl_OnLostFocus);
 
                 // Taking away the container turns the owning group or item back into a plain one,
                 // and the layout must be rebuilt. The group is checked before the item.
@@ -51,7 +51,7 @@ namespace Janus.Windows.ExplorerBar
             // focus state.
             this.showFocusCues = false;
 
-            if (this.GetSelectedItem() != null)
+            if (this.activeItem != null)
             {
                 this.Invalidate();
             }
@@ -74,7 +74,7 @@ namespace Janus.Windows.ExplorerBar
         {
             base.OnGotFocus(e);
 
-            if (this.GetSelectedItem() != null)
+            if (this.activeItem != null)
             {
                 this.Invalidate();
             }
@@ -150,7 +150,7 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         private void parentForm_Activation(object sender, EventArgs e)
         {
-            if (this.GetSelectedItem() != null)
+            if (this.activeItem != null)
             {
                 this.Invalidate();
             }
@@ -162,8 +162,8 @@ namespace Janus.Windows.ExplorerBar
             if (e.Control.GetType() == typeof(ExplorerBarContainerControl))
             {
                 ExplorerBarContainerControl c = (ExplorerBarContainerControl)e.Control;
-                c.Enter += new EventHandler(containerControl_Enter);
-                c.Leave += new EventHandler(containerControl_Leave);
+                c.Enter += new EventHandler(ContainerControl_OnGotFocus);
+                c.Leave += new EventHandler(ContainerControl_OnLostFocus);
             }
         }
 
@@ -293,8 +293,8 @@ namespace Janus.Windows.ExplorerBar
             int itemControlHeight;
             Rectangle itemControlRectangle;
 
-            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.groupsFormatStyle);
-            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.itemsFormatStyle);
+            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Merge(this.groupsFormatStyle);
+            ExplorerBarFormatStyle items = finalFormatStyle.Merge(this.itemsFormatStyle);
 
             this.containersLaidOut = false;
 
@@ -355,7 +355,7 @@ namespace Janus.Windows.ExplorerBar
                     }
 
                     // Resolve formatting
-                    ExplorerBarFormatStyle formatStyle = finalFormatStyle.Inherit(group.FormatStyle);
+                    ExplorerBarFormatStyle formatStyle = finalFormatStyle.Merge(group.FormatStyle);
 
                     // ColumnSpan 0 fills the rest of the row, and a span wider than the remaining
                     // columns is cut to fit them.
@@ -409,14 +409,14 @@ namespace Janus.Windows.ExplorerBar
                     }
                     if (itemHeight < 0)
                     {
-                        itemHeight = this.MeasureHeader(g, group, formatStyle);
+                        itemHeight = this.GetGroupHeaderHeight(g, group, formatStyle);
                     }
 
                     // Inherit may hand back the parent itself. Releasing it then would release
                     // finalFormatStyle, which is still needed for the later groups.
                     if (formatStyle != finalFormatStyle)
                     {
-                        formatStyle.Release();
+                        formatStyle.DisposeResources();
                     }
 
                     // Now, update the layout to reflect this.
@@ -432,13 +432,13 @@ namespace Janus.Windows.ExplorerBar
 
                         if (group.ContainerControl == null)
                         {
-                            this.InitializeContainerControl(group);
+                            this.AddContainer(group);
                         }
 
                         groupContainerControl = group.ContainerControl;
-                        if (groupContainerControl.explorerBar == null)
+                        if (groupContainerControl.owner == null)
                         {
-                            groupContainerControl.explorerBar = this;
+                            groupContainerControl.owner = this;
                             groupContainerControl.group = group;
                         }
                         if (group.Expanded)
@@ -526,13 +526,13 @@ namespace Janus.Windows.ExplorerBar
                                     this.containersLaidOut = true;
                                     if (item.ContainerControl == null)
                                     {
-                                        this.InitializeContainerControl(item);
+                                        this.AddContainer(item);
                                     }
 
                                     containerControl = item.ContainerControl;
-                                    if (containerControl.explorerBar == null)
+                                    if (containerControl.owner == null)
                                     {
-                                        containerControl.explorerBar = this;
+                                        containerControl.owner = this;
                                         containerControl.item = item;
                                     }
 
@@ -561,14 +561,14 @@ namespace Janus.Windows.ExplorerBar
                                 }
                                 else
                                 {
-                                    ExplorerBarFormatStyle groupItemInnerFormatStyle = items.Inherit(group.FormatStyle);
+                                    ExplorerBarFormatStyle groupItemInnerFormatStyle = items.Merge(group.FormatStyle);
 
-                                    groupItemsFS = groupItemInnerFormatStyle.Inherit(item.FormatStyle);
+                                    groupItemsFS = groupItemInnerFormatStyle.Merge(item.FormatStyle);
                                     itemControlHeight = item.Height;
 
                                     if (itemControlHeight < 0)
                                     {
-                                        itemControlHeight = this.MeasureItem(g, item, groupItemsFS, panelWidth, this.UseFlatBorder(group));
+                                        itemControlHeight = this.MeasureItemHeight(g, item, groupItemsFS, panelWidth, this.UseFlatBorder(group));
                                     }
 
                                     itemControlRectangle = new Rectangle(
@@ -579,7 +579,7 @@ namespace Janus.Windows.ExplorerBar
 
                                     offset += itemControlHeight;
 
-                                    groupItemInnerFormatStyle.Release();
+                                    groupItemInnerFormatStyle.DisposeResources();
                                 }
                             }
                             else
@@ -656,7 +656,7 @@ namespace Janus.Windows.ExplorerBar
             this.minimumWrapWidth = 30;
             offset = currentOffset;
 
-            finalFormatStyle.Release();
+            finalFormatStyle.DisposeResources();
             this.itemsMeasured = true;
 
             // Removes the gap added after the last group, then takes back the scroll shift, so innerHeight
@@ -769,7 +769,7 @@ namespace Janus.Windows.ExplorerBar
 
             #region Control resized
 
-            this.CheckControl();
+            this.ComputeInnerBounds();
 
             if (this.overlay == null)
             {
@@ -831,8 +831,8 @@ namespace Janus.Windows.ExplorerBar
             int groupContainerHeight;
             Rectangle groupContainerRectangle;
 
-            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Inherit(this.groupsFormatStyle);
-            ExplorerBarFormatStyle items = finalFormatStyle.Inherit(this.itemsFormatStyle);
+            ExplorerBarFormatStyle finalFormatStyle = inheritedFormatStyle.Merge(this.groupsFormatStyle);
+            ExplorerBarFormatStyle items = finalFormatStyle.Merge(this.itemsFormatStyle);
 
             bool hasItems = false;
             foreach (ExplorerBarGroup group in this.groups)
@@ -843,7 +843,7 @@ namespace Janus.Windows.ExplorerBar
                     #region Group is visible
 
                     hasItems = false;
-                    ExplorerBarFormatStyle formatStyle = finalFormatStyle.Inherit(group.FormatStyle);
+                    ExplorerBarFormatStyle formatStyle = finalFormatStyle.Merge(group.FormatStyle);
 
                     int groupHeaderHeight = group.HeaderHeight;
                     if (!group.ShowGroupCaption)
@@ -852,12 +852,12 @@ namespace Janus.Windows.ExplorerBar
                     }
                     if (groupHeaderHeight < 0)
                     {
-                        groupHeaderHeight = this.MeasureHeader(g, group, formatStyle);
+                        groupHeaderHeight = this.GetGroupHeaderHeight(g, group, formatStyle);
                     }
 
                     if (formatStyle != finalFormatStyle)
                     {
-                        formatStyle.Release();
+                        formatStyle.DisposeResources();
                     }
 
                     groupRectangle = new Rectangle(left, offset, availableSpace, groupHeaderHeight);
@@ -879,13 +879,13 @@ namespace Janus.Windows.ExplorerBar
 
                         if (group.ContainerControl == null)
                         {
-                            this.InitializeContainerControl(group);
+                            this.AddContainer(group);
                         }
 
                         groupContainer = group.ContainerControl;
-                        if (groupContainer.explorerBar == null)
+                        if (groupContainer.owner == null)
                         {
-                            groupContainer.explorerBar = this;
+                            groupContainer.owner = this;
                             groupContainer.group = group;
                         }
 
@@ -975,13 +975,13 @@ namespace Janus.Windows.ExplorerBar
                                     this.containersLaidOut = true;
                                     if (item.ContainerControl == null)
                                     {
-                                        this.InitializeContainerControl(item);
+                                        this.AddContainer(item);
                                     }
 
                                     groupContainer = item.ContainerControl;
-                                    if (groupContainer.explorerBar == null)
+                                    if (groupContainer.owner == null)
                                     {
-                                        groupContainer.explorerBar = this;
+                                        groupContainer.owner = this;
                                         groupContainer.item = item;
                                     }
 
@@ -1014,16 +1014,16 @@ namespace Janus.Windows.ExplorerBar
                                     #region Item is standard
 
                                     ExplorerBarFormatStyle groupItemInnerFormatStyle
-                                        = items.Inherit(group.FormatStyle);
+                                        = items.Merge(group.FormatStyle);
                                     ExplorerBarFormatStyle groupItemsFS
-                                        = groupItemInnerFormatStyle.Inherit(item.FormatStyle);
+                                        = groupItemInnerFormatStyle.Merge(item.FormatStyle);
 
                                     int pannelHeight = item.Height;
 
                                     if (pannelHeight < 0)
                                     {
                                         pannelHeight
-                                            = this.MeasureItem(g, item, groupItemsFS,
+                                            = this.MeasureItemHeight(g, item, groupItemsFS,
                                                 availableSpace, this.UseFlatBorder(group));
                                     }
 
@@ -1036,7 +1036,7 @@ namespace Janus.Windows.ExplorerBar
 
                                     offset += pannelHeight;
 
-                                    groupItemInnerFormatStyle.Release();
+                                    groupItemInnerFormatStyle.DisposeResources();
 
                                     #endregion
                                 }
@@ -1099,7 +1099,7 @@ namespace Janus.Windows.ExplorerBar
             }
             this.minimumWrapWidth = 30;
 
-            finalFormatStyle.Release();
+            finalFormatStyle.DisposeResources();
             this.itemsMeasured = true;
 
             offset -= this.groupSeparation;
@@ -1279,7 +1279,7 @@ namespace Janus.Windows.ExplorerBar
             // Built from the control's own colors. The caller owns the result and must Release it.
             ExplorerBarFormatStyle df = new ExplorerBarFormatStyle();
 
-            df.SetDefaults(this.alpha, this.GetStyleContext(), this.GetStyleOwner());
+            df.SetAlpha(this.alpha, this.GetBackColorAlphaMode(), this.GetForeColorAlphaMode());
             df.BackColor = this.BackColor;
             df.ForeColor = this.ForeColor;
             return df;
@@ -1313,12 +1313,12 @@ namespace Janus.Windows.ExplorerBar
         {
             // Pushes the current visual style to every style object, so system color changes are
             // picked up.
-            backgroundFormatStyle.SetVisualStyle(this.VisualStyle);
-            groupsFormatStyle.SetVisualStyle(this.VisualStyle);
-            itemsFormatStyle.SetVisualStyle(this.VisualStyle);
-            specialGroupsFormatStyle.SetVisualStyle(this.VisualStyle);
-            hoverItemFormatStyle.SetVisualStyle(this.VisualStyle);
-            selectedItemFormatStyle.SetVisualStyle(this.VisualStyle);
+            backgroundFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            groupsFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            itemsFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            specialGroupsFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            hoverItemFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            selectedItemFormatStyle.ApplyVisualStyle(this.VisualStyle);
         }
 
         private void OnPaintBackgroundInternal(Graphics g, Rectangle rect)
@@ -1330,44 +1330,44 @@ namespace Janus.Windows.ExplorerBar
             {
                 this.MeasureGroups(g, currentFormatStyle);
             }
-            this.PaintBackground(g, rect, currentFormatStyle);
+            this.DrawBackground(g, rect);
 
-            currentFormatStyle.Release();
+            currentFormatStyle.DisposeResources();
         }
 
         internal void ResetContainerControlColors(ExplorerBarContainerControl container,
            ExplorerBarGroup group, ExplorerBarItem item)
         {
-            this.ReloadColorsHashTable();
+            this.InitColors();
 
-            bool hasTheme = this.HasTheme(ThemedArea.Items);
+            bool hasTheme = this.IsThemedArea(ThemedArea.Items);
 
             // Resolve default appearance
             ExplorerBarFormatStyle currentFormatStyle = this.CreateDefaultAppearance();
             // Style chain: control defaults, then the items style, then the group's item style,
             // then the item's own style when an item is given.
             ExplorerBarFormatStyle columnFormatStyle
-                = currentFormatStyle.Inherit(this.itemsFormatStyle);
+                = currentFormatStyle.Merge(this.itemsFormatStyle);
 
-            columnFormatStyle = columnFormatStyle.Inherit(group.ItemsFormatStyle);
+            columnFormatStyle = columnFormatStyle.Merge(group.ItemsFormatStyle);
             if (item != null)
             {
-                columnFormatStyle = columnFormatStyle.Inherit(item.FormatStyle);
+                columnFormatStyle = columnFormatStyle.Merge(item.FormatStyle);
             }
 
-            container.InitContainer(columnFormatStyle);
+            container.GroupFormatStyle = columnFormatStyle;
 
             // Create item inner area BgImage
             if (hasTheme && columnFormatStyle.BackgroundThemeStyle != BackgroundThemeStyle.None && this.themeBuilder == null)
             {
-                this.themeBuilder = new ThemedBackgroundImage(themeImages.Images[0], themeImages.Images[1], themeImages.Images[2]);
+                this.themeBuilder = new VisualRenderer(themeImages.Images[0], themeImages.Images[1], themeImages.Images[2]);
             }
         }
 
         internal bool UseFlatBorder(ExplorerBarGroup group)
         {
             // Default falls back to the control-wide setting showGroupBorder.
-            if (group.ShowGroupBorder == TriState.Default)
+            if (group.ShowGroupBorder == TriState.Empty)
             {
                 return showGroupBorder;
             }

@@ -19,15 +19,15 @@ namespace Janus.Windows.ExplorerBar
 			animationDelay = 50;
 			animating = true;
 			long t1 = DateTime.Now.Ticks;
-			ExplorerBarFormatStyle style = StyleSheet;
-			SetStyles();
+			ExplorerBarFormatStyle style = CreateDefaultAppearance();
+			InitColors();
 			Bitmap imgGroup=null;
 			bool muestrc = false;
 			Rectangle clientRectangle;
-			if (it != 1)
-				clientRectangle = new Rectangle( group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
+			if (columns != 1)
+				clientRectangle = new Rectangle( group.HeaderBounds.Left, group.HeaderBounds.Bottom, group.HeaderBounds.Width, innerBounds.Bottom + group.ContainerBounds.Height );
 			else
-				clientRectangle = new Rectangle( innerBounds.Left, group.SelectClientRectangle().Bottom, innerBounds.Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
+				clientRectangle = new Rectangle( innerBounds.Left, group.HeaderBounds.Bottom, innerBounds.Width, innerBounds.Bottom + group.ContainerBounds.Height );
 
 			Region clientRegion = new Region( clientRectangle );
 			Graphics gImage=null;
@@ -51,17 +51,17 @@ namespace Janus.Windows.ExplorerBar
             }
 			ExplorerBarFormatStyle fs;
 			ExplorerBarFormatStyle hfs;
-			// Header style layering: StyleSheet, then the special or normal group style, then the
+			// Header style layering: CreateDefaultAppearance(), then the special or normal group style, then the
 			// focus header style on top.
 			if (group.SpecialGroup)
 			{
-				fs = style.Extend(this.specialGroupsFormatStyle);
-				hfs = fs.Extend(this.hoverSpecialGroupFormatStyle);
+				fs = style.Merge(this.specialGroupsFormatStyle);
+				hfs = fs.Merge(this.hoverSpecialGroupFormatStyle);
 			}
 			else
 			{
-				fs = style.Extend(this.groupsFormatStyle);
-				hfs = fs.Extend(this.hoverGroupFormatStyle);
+				fs = style.Merge(this.groupsFormatStyle);
+				hfs = fs.Merge(this.hoverGroupFormatStyle);
 			}
 			if (this.IsThemedArea(ThemedArea.Background) && this.themeBuilder == null)
 				this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
@@ -86,31 +86,31 @@ namespace Janus.Windows.ExplorerBar
 					group._collapsed = false;
 					return;
 				}
-				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Height, gtb);
-				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Height, gtb);
+				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.ContainerBounds.Height, gtb);
+				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.ContainerBounds.Height, gtb);
 				gImage = Graphics.FromImage(imgGroup);
 				gImgComplete = Graphics.FromImage(imgComplete);
-				Rectangle tmpRectComplete = new Rectangle(0,0, innerBounds.Width, innerBounds.Bottom + group.CalcClientRectangle().Height );
-				this.RenderBackground(gImgComplete, innerBounds);
+				Rectangle tmpRectComplete = new Rectangle(0,0, innerBounds.Width, innerBounds.Bottom + group.ContainerBounds.Height );
+				this.DrawBackground(gImgComplete, innerBounds);
 				bg = new SolidBrush(Color.Transparent);
 				gImage.FillRectangle( bg, innerBounds );
 				bg.Dispose();
 				bg= null;
 				gImage.Clip = tmpRegion;
-				this.DrawControlBackground( gImage, tmpRectComplete );
-                this.DrawControlBackground(gImgComplete, tmpRectComplete);
+				this.DrawBackground(gImage, tmpRectComplete);
+                this.DrawBackground(gImgComplete, tmpRectComplete);
 			
 				// Fade effect
 				if( this.effect == Janus.Windows.ExplorerBar.Effect.Fade)
 				{
-                    this.FadeOut(gImage, group.CalcClientRectangle(), 190);
+                    this.FadeOut(gImage, group.ContainerBounds, 190);
 				}
 
 				gtb.Clip = clientRegion;
 		
 				gImgComplete.Clip = clientRegion;
 
-				Rectangle tmpRect = new Rectangle( this.ClientRectangle.Left, (int)(group.SelectClientRectangle().Bottom), ClientRectangle.Width, imgGroup.Height);
+				Rectangle tmpRect = new Rectangle( this.ClientRectangle.Left, (int)(group.HeaderBounds.Bottom), ClientRectangle.Width, imgGroup.Height);
 			
 		
 				// Collapse: each frame moves the group image up 15 px. The loop ends on the frame
@@ -122,12 +122,12 @@ namespace Janus.Windows.ExplorerBar
 					{
 						t1 = DateTime.Now.Ticks;
 						tmpRect.Y = tmpRect.Y - 15;
-						if(dlargo + 15 >= group.CalcClientRectangle().Height)
+						if(dlargo + 15 >= group.ContainerBounds.Height)
 						{
 							group._collapsed = false;
 							// The last frame snaps to the header bottom minus the client height
 							// plus 1, instead of taking another 15 px step past it.
-							tmpRect.Y = (int)(group.SelectClientRectangle().Bottom - group.CalcClientRectangle().Height + 1);
+							tmpRect.Y = (int)(group.HeaderBounds.Bottom - group.ContainerBounds.Height + 1);
 						
 							shouldStop = false;
 						}
@@ -135,18 +135,18 @@ namespace Janus.Windows.ExplorerBar
 						// Each frame repaints the background into the off-screen bitmap and draws
 						// the sliding group image over it. The whole frame then goes to gb in one
 						// call, so no half-drawn frame reaches the screen.
-						this.RenderBackground( gImgComplete, actualTotalRect);
-						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.SelectClientRectangle().Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						this.DrawBackground( gImgComplete, actualTotalRect);
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.HeaderBounds.Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
 				// innerBounds loses the group's client height after the animation, here and in the expand
 				// branch.
-				this.innerBounds.Height -= group.CalcClientRectangle().Height;
+				this.innerBounds.Height -= group.ContainerBounds.Height;
 				group._collapsed = false;
 				// animating is cleared before the relayout and repaint that follow the animation.
 				animating = false;
-				RecalcLayout(gtb, style);
+				MeasureGroups(gtb, style);
 				Invalidate(true);
 				Update();
 				tmpRegion.Dispose();
@@ -158,7 +158,7 @@ namespace Janus.Windows.ExplorerBar
 				// kept hidden while the frames are drawn. After the loop it is restored and a full
 				// relayout replaces the plain invalidate.
 				bool vislargeIL = scrollBar.Visible;
-				RecalcLayout(gtb,style);
+				MeasureGroups(gtb, style);
 				bool nvislargeIL = scrollBar.Visible;
 				if( nvislargeIL != vislargeIL)
 				{
@@ -175,10 +175,10 @@ namespace Janus.Windows.ExplorerBar
 					this.DrawCloseButton(gtb,group,hfs);
 
 
-				if (it == 1)
-					clientRectangle = new Rectangle(0, group.SelectClientRectangle().Bottom, this.ClientRectangle.Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
+				if (columns == 1)
+					clientRectangle = new Rectangle(0, group.HeaderBounds.Bottom, this.ClientRectangle.Width, innerBounds.Height + group.ContainerBounds.Bottom);
 				else
-					clientRectangle = new Rectangle(group.SelectClientRectangle().Left, group.SelectClientRectangle().Bottom, group.SelectClientRectangle().Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
+					clientRectangle = new Rectangle(group.HeaderBounds.Left, group.HeaderBounds.Bottom, group.HeaderBounds.Width, innerBounds.Height + group.ContainerBounds.Bottom);
 				Region tmpRegion = new Region(clientRectangle);
 
 				if (innerBounds.Width <= 0 && innerBounds.Height <= 0)
@@ -186,28 +186,28 @@ namespace Janus.Windows.ExplorerBar
 
 				// Expand: the image starts one client height above the header bottom and slides
 				// down 15 px per frame. The last frame snaps to imgstarty plus the client height.
-				int imgstarty = group.SelectClientRectangle().Bottom - group.CalcClientRectangle().Height;
+				int imgstarty = group.HeaderBounds.Bottom - group.ContainerBounds.Height;
 
-				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Bottom, gtb);
+				imgGroup = new Bitmap(innerBounds.Width, innerBounds.Height + group.ContainerBounds.Bottom, gtb);
 				gImage = Graphics.FromImage( imgGroup);
 
-				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.CalcClientRectangle().Bottom, gtb );
+				imgComplete = new Bitmap(innerBounds.Width, innerBounds.Height + group.ContainerBounds.Bottom, gtb );
 				gImgComplete=Graphics.FromImage(imgComplete);
 
-				Rectangle tmpRectComplete = new Rectangle(0,0, ClientRectangle.Width, innerBounds.Height + group.CalcClientRectangle().Bottom);
+				Rectangle tmpRectComplete = new Rectangle(0,0, ClientRectangle.Width, innerBounds.Height + group.ContainerBounds.Bottom);
 
 				gImage.Clip = tmpRegion;
 				bg = new SolidBrush(Color.Transparent);
 				gImage.FillRectangle(bg,tmpRectComplete);
-                this.DrawControlBackground(gImage, tmpRectComplete);
-                this.DrawControlBackground(gImgComplete, tmpRectComplete);
+                this.DrawBackground(gImage, tmpRectComplete);
+                this.DrawBackground(gImgComplete, tmpRectComplete);
 				bg.Dispose();
 				bg = null;
 
 				// Fade effect
 				if( this.effect == Janus.Windows.ExplorerBar.Effect.Fade)
 				{
-                    this.FadeOut(gImage, group.CalcClientRectangle(), 190);
+                    this.FadeOut(gImage, group.ContainerBounds, 190);
 				}
 				
 				gtb.Clip = clientRegion;
@@ -223,23 +223,23 @@ namespace Janus.Windows.ExplorerBar
 					{
 						t1 = DateTime.Now.Ticks;
 						tmpRect.Y = tmpRect.Y + 15;
-						if(dlargo + 15 >= group.CalcClientRectangle().Height)
+						if(dlargo + 15 >= group.ContainerBounds.Height)
 						{
-							tmpRect.Y  = (int)(imgstarty + group.CalcClientRectangle().Height);
+							tmpRect.Y  = (int)(imgstarty + group.ContainerBounds.Height);
 							shouldStop = false;
 						}
 						dlargo += 15;
-						this.RenderBackground(gImgComplete, actualTotalRect);
-						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.SelectClientRectangle().Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						this.DrawBackground(gImgComplete, actualTotalRect);
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.HeaderBounds.Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
 				animating = false;
 				// Puts back the visibility that the relayout computed before the animation.
 				scrollBar.Visible = nvislargeIL;
-				this.innerBounds.Height -= group.CalcClientRectangle().Height;
+				this.innerBounds.Height -= group.ContainerBounds.Height;
 				if(muestrc)
-					RecalcLayout(true);
+					RefreshLayout();
 				else
 					this.Invalidate(true);
 
@@ -269,9 +269,9 @@ namespace Janus.Windows.ExplorerBar
             // A temporary style is disposed only when Extend gave an object distinct from the
             // style it was built on.
             if (hfs != fs)
-                hfs.DisposeTempStyle();
+                hfs.DisposeResources();
             if (fs != style)
-                fs.DisposeTempStyle();
+                fs.DisposeResources();
 		}
 
         /// <summary>
@@ -310,7 +310,7 @@ namespace Janus.Windows.ExplorerBar
 					this.showGroupBorder = value;
 					if(containersLaidOut)
 					{
-						RecalcLayout(true);
+						RefreshLayout();
 					}
 					else
 					{
@@ -351,7 +351,7 @@ namespace Janus.Windows.ExplorerBar
 				if(this.defaultItemImageIndex != value)
 				{
 					this.defaultItemImageIndex = value;
-					RecalcLayout(true);
+					RefreshLayout();
 				}
 			}
 		}
@@ -369,7 +369,7 @@ namespace Janus.Windows.ExplorerBar
 				if(this.defaultGroupImageIndex != value)
 				{
 					this.defaultGroupImageIndex = value;
-					RecalcLayout(true);
+					RefreshLayout();
 				}
 			}
 		}
@@ -383,7 +383,7 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		private int SelectImageIndexListLarge(ExplorerBarItem exbi)
 		{
-			if(exbi.ItemType == ItemType.Button)
+			if(exbi.ItemType == ItemType.LinkButton)
 			{
                 if (exbi.Image == null && exbi.Icon == null)
 				{
@@ -427,7 +427,7 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         private Image SelectImage(ExplorerBarItem exbi)
         {
-            if (exbi.ItemType == ItemType.Button)
+            if (exbi.ItemType == ItemType.LinkButton)
             {
                 if (exbi.Image != null)
                 {
@@ -505,17 +505,17 @@ namespace Janus.Windows.ExplorerBar
             switch (foregroundThemeStlye)
             {
                 case ForegroundThemeStyle.GroupHeader:
-                    this.themeBuilder.DibujarTexto(dc, font, txt, visualStyle, false, rectText, stringFormat, selected, shouldRenderThemedText);
+                    this.themeBuilder.PaintText(dc, font, txt, visualStyle, false, rectText, stringFormat, selected, shouldRenderThemedText);
                     break;
                 case ForegroundThemeStyle.SpecialGroupHeader:
-                    this.themeBuilder.DibujarTexto(dc, font, txt, visualStyle, true, rectText, stringFormat, selected, shouldRenderThemedText);
+                    this.themeBuilder.PaintText(dc, font, txt, visualStyle, true, rectText, stringFormat, selected, shouldRenderThemedText);
                     break;
                 case ForegroundThemeStyle.Item:
                     if (shouldRenderThemedText)
                     {
                         if (visualStyle == VisualStyle.Office2003)
                         {
-                             _BrushText = new SolidBrush(this.themeBuilder.GradientStatusTextColor);
+                             _BrushText = new SolidBrush(this.themeBuilder.office2003TextColor);
                         }
                         else
                         {
@@ -528,7 +528,7 @@ namespace Janus.Windows.ExplorerBar
                     }
                     else
                     {
-						this.PaintText( dc, Janus.Windows.ExplorerBar.AlphaMode.Opaque, txt, font, stringFormat,rectText, true);
+						this.DrawText( dc, Janus.Windows.ExplorerBar.AlphaMode.Opaque, txt, font, stringFormat,rectText, true);
                     }
                     break;
             }
@@ -584,14 +584,14 @@ namespace Janus.Windows.ExplorerBar
                     ((VisualRenderer)this.themeBuilder).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
                     break;
                 case BackgroundThemeStyle.Items:
-                    ((VisualRenderer)this.themeBuilder).DrawItems(dc, rectGradient, rectFill, visualStyle, selected, focused);
+                    ((VisualRenderer)this.themeBuilder).PaintItemBackground(dc, rectGradient, rectFill, visualStyle, selected, focused);
                     break;
                 case BackgroundThemeStyle.GroupHeader:
                 case BackgroundThemeStyle.SpecialGroupHeader:
                     HeaderRoundCorners hrc = this.headerRoundCorners;
                     // Default corners depend on the visual style: left only under Office2003, both
                     // sides otherwise.
-                    if (headerRoundCorners == HeaderRoundCorners.Default)
+                    if (headerRoundCorners == HeaderRoundCorners.UseDefault)
                     {
                         if (visualStyle == VisualStyle.Office2003)
                             hrc = HeaderRoundCorners.Left;
@@ -601,10 +601,10 @@ namespace Janus.Windows.ExplorerBar
 
                     if (themeStyle == BackgroundThemeStyle.SpecialGroupHeader)
                     {
-                        ((VisualRenderer)this.themeBuilder).DrawHeader(dc, rectGradient, true, visualStyle, hrc);
+                        ((VisualRenderer)this.themeBuilder).PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
                     }
                     else
-                       ((VisualRenderer)this.themeBuilder).DrawHeader(dc, rectGradient, false, visualStyle, hrc);
+                       ((VisualRenderer)this.themeBuilder).PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
                     break;
                 
                 case BackgroundThemeStyle.GroupHeaderInverted:
@@ -659,11 +659,11 @@ namespace Janus.Windows.ExplorerBar
             Alignment actualTextAlign = GetAlignment(exbi.TextAlignment);
             Alignment actualImageAlign = GetAlignment(exbi.ImageAlignment);
 
-            if (exbi.ItemType == ItemType.Button)
+            if (exbi.ItemType == ItemType.LinkButton)
 			{
 				if ((smIm != null)|| (exbi.Icon != null))
 				{
-					size = CalculateItemImageSize(exbi);
+					size = GetItemIconSize(exbi);
 					
 					
 					// iw holds the image height and ih its width.
@@ -720,7 +720,7 @@ namespace Janus.Windows.ExplorerBar
 					// hover area is not Office2003 and the style explicitly has no underline.
 					if (exbi._state == ItemState.Focus)
 					{
-						itemStyle = stl.Extend(hoverItemFormatStyle);
+						itemStyle = stl.Merge(hoverItemFormatStyle);
 						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
 							itemStyle.ForegroundThemeStyle = foregroundTheme;
 						if (themeArea && itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.Item && this.GetVisualStyle(ExplorerArea.HoverItem) != VisualStyle.Office2003 && itemStyle.FontUnderline == TriState.False)
@@ -733,7 +733,7 @@ namespace Janus.Windows.ExplorerBar
 					// hover style instead of layering on it.
 					if((keepSelection && selectedItem == exbi) || (currentItem == exbi && exbi._state == ItemState.Focus))
 					{
-						itemStyle = stl.Extend(selectedItemFormatStyle);
+						itemStyle = stl.Merge(selectedItemFormatStyle);
 						if (itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
 							itemStyle.ForegroundThemeStyle = foregroundTheme;
 						fcs = true;
@@ -753,14 +753,14 @@ namespace Janus.Windows.ExplorerBar
 				// Under Office2003 the brush spans the whole group body so adjacent items share
 				// one continuous gradient. The fill still covers only this item.
 				if (vst == VisualStyle.Office2003)
-					tmpRect = exbi.Group.CalcClientRectangle();
-				if(itemStyle.GetBrush(rect)!=null)
+					tmpRect = exbi.Group.ContainerBounds;
+				if(itemStyle.GetBackgroundBrush(rect)!=null)
 				{
-					dc.FillRectangle( itemStyle.GetBrush(tmpRect), rect);
+					dc.FillRectangle( itemStyle.GetBackgroundBrush(tmpRect), rect);
 					
 					if((hov || fcs) && this.GetVisualStyle(ExplorerArea.HoverItem) == VisualStyle.Office2003 )
 					{
-						JNSL.DrawRectangle(dc, SystemPens.Highlight, rect);
+						JNSL.DrawBorder(dc, SystemPens.Highlight, rect);
 					}
 				}
 			
@@ -771,11 +771,11 @@ namespace Janus.Windows.ExplorerBar
                 // Themed Items backgrounds likewise take their gradient from the group body.
                 if (itemStyle.BackgroundThemeStyle == BackgroundThemeStyle.Items)
                 {
-                    rectBg = exbi.Group.CalcClientRectangle();
+                    rectBg = exbi.Group.ContainerBounds;
                 }
                 this.DrawControlBackground(dc, itemStyle.BackgroundThemeStyle, rectBg, rect, ExplorerArea.Items, hov, fcs, enabled,false );				
 			}
-			if(exbi.Icon!=null && exbi.ItemType == ItemType.Button)
+			if(exbi.Icon!=null && exbi.ItemType == ItemType.LinkButton)
 			{
                 if (enabled)
                 {
@@ -858,7 +858,7 @@ namespace Janus.Windows.ExplorerBar
 						Brush fbColor = null;
 						if(!themeArea || itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
 						{
-							fbColor = itemStyle.GetForeColorBrush();
+							fbColor = itemStyle.ForeColorBrush;
 							if (fbColor != null)
 							{
 								dc.DrawString(exbi.Text, drawFont, fbColor, rectText, stringFormat);
@@ -907,7 +907,7 @@ namespace Janus.Windows.ExplorerBar
 
 							tmpDrawRect.Inflate(-1, -1);
 							pen.DashStyle = DashStyle.Dash;
-							JNSL.DrawRectangle(dc, pen, tmpDrawRect);
+							JNSL.DrawBorder(dc, pen, tmpDrawRect);
 							pen.Dispose();
 							pen = null;
 
@@ -918,7 +918,7 @@ namespace Janus.Windows.ExplorerBar
 						// Disabled text is shifted 1 px right and down.
 						rectText.Offset(1,1);
 						if(!themeArea || itemStyle.ForegroundThemeStyle == ForegroundThemeStyle.None)
-							this.PaintText( dc, itemStyle.ForeColorAlphaMode, exbi.Text, drawFont, stringFormat, rectText, true);
+							this.DrawText( dc, itemStyle.ForeColorAlphaMode, exbi.Text, drawFont, stringFormat, rectText, true);
 						else
 							DrawGroupText(dc,exbi.Text,drawFont, itemStyle.ForegroundThemeStyle, rectText, ExplorerArea.Items, stringFormat, hov, false );		
 					}
@@ -938,7 +938,7 @@ namespace Janus.Windows.ExplorerBar
 			// itemStyle can be stl itself, so the underline taken on entry is written back before
 			// the temporary style is released.
 			itemStyle.FontUnderline = textUnderline;
-			itemStyle.DisposeTempStyle();
+			itemStyle.DisposeResources();
 			stringFormat.Dispose();
             stringFormat = null;
 		}
@@ -947,15 +947,15 @@ namespace Janus.Windows.ExplorerBar
             this.OnDrawExplorerBarArea(e);
         }
 		/// <summary>
-		/// Builds the effective style for an area. Headers: StyleSheet, then specialGroupsFormatStyle or groupsFormatStyle, then the
+		/// Builds the effective style for an area. Headers: CreateDefaultAppearance(), then specialGroupsFormatStyle or groupsFormatStyle, then the
 		/// group's FormatStyle. hoverSpecialGroupFormatStyle or hoverGroupFormatStyle goes on top when the group is focused and both it and the
-		/// control are enabled. Items: StyleSheet, itemsFormatStyle, the group's ItemsFormatStyle, the item's
+		/// control are enabled. Items: CreateDefaultAppearance(), itemsFormatStyle, the group's ItemsFormatStyle, the item's
 		/// FormatStyle, then hoverItemFormatStyle when focused and enabled. o must be an ExplorerBarItem for Items
 		/// and an ExplorerBarGroup for any other area, or the cast throws.
 		/// </summary>
 		private ExplorerBarFormatStyle GetRenderStyle(ExplorerArea ss, object o)
 		{
-			ExplorerBarFormatStyle fsLocal = StyleSheet;
+			ExplorerBarFormatStyle fsLocal = CreateDefaultAppearance();
 
             if (ss == ExplorerArea.GroupHeader)
 			{
@@ -963,14 +963,14 @@ namespace Janus.Windows.ExplorerBar
                 ExplorerBarFormatStyle _specialFstyle2 = null;
 				if(grp.SpecialGroup)
 				{
-					_specialFstyle2 = fsLocal.Extend(specialGroupsFormatStyle);
+					_specialFstyle2 = fsLocal.Merge(specialGroupsFormatStyle);
 				}
 				else
 				{
-					_specialFstyle2 = fsLocal.Extend(groupsFormatStyle); 
+					_specialFstyle2 = fsLocal.Merge(groupsFormatStyle); 
 				}
 
-				ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(grp.FormatStyle);
+				ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Merge(grp.FormatStyle);
 				bool focused = base.Enabled && grp.Enabled;
 
 				if( grp.State == ItemState.Focus || grp.State == ItemState.SelectedFocus)
@@ -979,11 +979,11 @@ namespace Janus.Windows.ExplorerBar
 					{
 						if(grp.SpecialGroup)
 						{
-							grpFstyle = grpFstyle.Extend(hoverSpecialGroupFormatStyle);
+							grpFstyle = grpFstyle.Merge(hoverSpecialGroupFormatStyle);
 						}
 						else
 						{
-							grpFstyle = grpFstyle.Extend(hoverGroupFormatStyle);
+							grpFstyle = grpFstyle.Merge(hoverGroupFormatStyle);
 						}
 					}
 				}
@@ -1005,18 +1005,18 @@ namespace Janus.Windows.ExplorerBar
 					parentGroup = (ExplorerBarGroup)o;
 				}
 
-				ExplorerBarFormatStyle itemStyle = fsLocal.Extend(itemsFormatStyle);
-				itemStyle = itemStyle.Extend(parentGroup.ItemsFormatStyle);
+				ExplorerBarFormatStyle itemStyle = fsLocal.Merge(itemsFormatStyle);
+				itemStyle = itemStyle.Merge(parentGroup.ItemsFormatStyle);
                 if (ss == ExplorerArea.Items)
 				{
-					ExplorerBarFormatStyle itemStyle2 = itemStyle.Extend(item.FormatStyle);
+					ExplorerBarFormatStyle itemStyle2 = itemStyle.Merge(item.FormatStyle);
 					bool focused = base.Enabled && parentGroup.Enabled && item.Enabled;
 			
-					if(item.State == ItemState.Focus || item.State == ItemState.SelectedFocus)
+					if(item._state == ItemState.Focus || item._state == ItemState.SelectedFocus)
 					{
 						if(focused)
 						{
-							itemStyle2 = itemStyle2.Extend(hoverItemFormatStyle);							
+							itemStyle2 = itemStyle2.Merge(hoverItemFormatStyle);							
 						}
 					}
 					return itemStyle2;
@@ -1040,7 +1040,7 @@ namespace Janus.Windows.ExplorerBar
                 ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
 				ExplorerBarGroup grp = (ExplorerBarGroup)o;
 				if(fs != null)
-					return fs.GetBrush(grp.SelectClientRectangle());
+					return fs.GetBackgroundBrush(grp.HeaderBounds);
 			}
 			else
 			{
@@ -1051,13 +1051,13 @@ namespace Janus.Windows.ExplorerBar
                 {
                     item = (ExplorerBarItem)o;
                     fs = this.GetRenderStyle(ss, o);
-                    return fs.GetBrush(item.Bounds);
+                    return fs.GetBackgroundBrush(item.Bounds);
                 }
                 else
                 {
                     parentGroup = (ExplorerBarGroup)o;
                     ExplorerBarFormatStyle style = this.GetRenderStyle(ss, o);
-                    return style.GetBrush(parentGroup.CalcClientRectangle());
+                    return style.GetBackgroundBrush(parentGroup.ContainerBounds);
                 }
 			}
 			return null;
@@ -1103,14 +1103,14 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		internal Brush GetForeColorBrush(ExplorerArea ss, object o)
 		{
-			ExplorerBarFormatStyle styleSheet = StyleSheet;
+			ExplorerBarFormatStyle styleSheet = CreateDefaultAppearance();
 			
 			if(ss == ExplorerArea.GroupHeader)
 			{
 				ExplorerBarGroup grp = (ExplorerBarGroup)o;
 				
 				ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
-				return fs.GetForeColorBrush();
+				return fs.ForeColorBrush;
 			}
 			else
 			{
@@ -1119,12 +1119,12 @@ namespace Janus.Windows.ExplorerBar
 					return null;
 				ExplorerBarFormatStyle fs = this.GetRenderStyle(ss, o);
 				
-				return fs.GetForeColorBrush();
+				return fs.ForeColorBrush;
 			}
 		}
         internal Color GetForeColor(ExplorerArea ss, object o)
         {
-            ExplorerBarFormatStyle styleSheet = StyleSheet;
+            ExplorerBarFormatStyle styleSheet = CreateDefaultAppearance();
 
             if (ss == ExplorerArea.GroupHeader)
             {
@@ -1152,11 +1152,11 @@ namespace Janus.Windows.ExplorerBar
 		{
 			if(area == ExplorerArea.Background)
 			{
-				this.DrawClientBackground(dc, ClientRectangle, ClientRectangle, true);
+				this.DrawBackground(dc, ClientRectangle, ClientRectangle, true);
 			}
 			else
 			{
-                var render = StyleSheet;
+                var render = CreateDefaultAppearance();
 				ExplorerBarGroup group = null;
 				ExplorerBarItem item = null;
 				if(area == ExplorerArea.Items)
@@ -1175,27 +1175,27 @@ namespace Janus.Windows.ExplorerBar
 					ExplorerBarFormatStyle _specialFstyle2 = null;
 					if(group.SpecialGroup)
 					{
-						_specialFstyle2 = render.Extend(specialGroupsFormatStyle);
+						_specialFstyle2 = render.Merge(specialGroupsFormatStyle);
 					}
 					else
 					{
-						_specialFstyle2 = render.Extend(groupsFormatStyle);
+						_specialFstyle2 = render.Merge(groupsFormatStyle);
 					}
-					ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Extend(group.FormatStyle);
+					ExplorerBarFormatStyle grpFstyle = _specialFstyle2.Merge(group.FormatStyle);
 					// This header style leaves out the focus layer that GetRenderStyle adds.
-					this.DrawGroupHeader( dc, group, group.SelectClientRectangle(), grpFstyle, false);
-					grpFstyle.DisposeTempStyle();
-					_specialFstyle2.DisposeTempStyle();
+					this.DrawGroupHeader( dc, group, group.HeaderBounds, grpFstyle, false);
+					grpFstyle.DisposeResources();
+					_specialFstyle2.DisposeResources();
 				}
 				else
 				{			
-					ExplorerBarFormatStyle itemStyle = render.Extend(itemsFormatStyle);
-					itemStyle = itemStyle.Extend(group.ItemsFormatStyle);
+					ExplorerBarFormatStyle itemStyle = render.Merge(itemsFormatStyle);
+					itemStyle = itemStyle.Merge(group.ItemsFormatStyle);
                     if (area == ExplorerArea.Items)
                     {
                         if (!this.IsThemedArea(ThemedArea.Items))
                         {
-                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), itemStyle.GetBrush(group.CalcClientRectangle()), group.CalcClientRectangle());
+                            this.DrawGroupBackground(dc, group, group.ContainerBounds, itemStyle.GetBackgroundBrush(group.ContainerBounds), group.ContainerBounds);
                         }
                         else
                         {
@@ -1205,19 +1205,19 @@ namespace Janus.Windows.ExplorerBar
                             {
                                 this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
                             }
-                            this.DrawGroupExpanded(dc, group, group.CalcClientRectangle(), this.themeBuilder.GetControlBackgroundBrush(), group.CalcClientRectangle());
+                            this.DrawGroupBackground(dc, group, group.ContainerBounds, this.themeBuilder.GroupBackBrush, group.ContainerBounds);
                         }
-                        group.WatermarkImage.RenderWatermarkImage(dc, group.CalcClientRectangle());
+                        group.WatermarkImage.RenderImage(dc, group.ContainerBounds);
                     }
                     else
                     {
-                        ExplorerBarFormatStyle et2 = itemStyle.Extend(item.FormatStyle);
+                        ExplorerBarFormatStyle et2 = itemStyle.Merge(item.FormatStyle);
                         this.DrawItem(dc, item, item.Bounds, et2, false);
-                        et2.DisposeTempStyle();
+                        et2.DisposeResources();
                     }
-					itemStyle.DisposeTempStyle();
+					itemStyle.DisposeResources();
 				}
-				render.DisposeTempStyle();
+				render.DisposeResources();
 			}
 			
 		}

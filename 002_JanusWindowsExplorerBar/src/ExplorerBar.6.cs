@@ -50,7 +50,7 @@ namespace Janus.Windows.ExplorerBar
             bool ownerDrawn = false;
 
             //find intersected rectangle between the update rectangle and client rectangle
-            Rectangle rcItems = Rectangle.Intersect(rc, gb.DrawRectangle);
+            Rectangle rcItems = Rectangle.Intersect(rc, gb.ContainerBounds);
 
             ExplorerBarFormatStyle itemStyle;
 
@@ -58,10 +58,10 @@ namespace Janus.Windows.ExplorerBar
 
             Region RegionPrev = Graph.Clip;
 
-            Region itemClip = new Region(gb.DrawRectangle);
+            Region itemClip = new Region(gb.ContainerBounds);
             Graph.Clip = itemClip;
 
-            UpdateArea(ExplorerArea.Items);
+            ApplyStyleDefaults(this.ItemsFormatStyle, this.GetVisualStyle(ExplorerArea.Items));
 
             DrawExplorerBarAreaEventArgs de;
             foreach (ExplorerBarItem item in gb.Items)
@@ -74,7 +74,7 @@ namespace Janus.Windows.ExplorerBar
                     if (!(drawRect.IsEmpty))
                     {
                         itemStyle = new ExplorerBarFormatStyle(style);
-                        itemStyle = itemStyle.Combine(item.FormatStyle);
+                        itemStyle = itemStyle.Merge(item.FormatStyle);
 
                         if (itemsAreOwnerDrawn)
                         {
@@ -87,13 +87,13 @@ namespace Janus.Windows.ExplorerBar
                         if (!ownerDrawn)
                             DrawItem(Graph, item, item.Bounds, itemStyle, true);
 
-                        itemStyle.ReleaseBrushes();
+                        itemStyle.DisposeResources();
                     }
                 }
             }
 
             //Call helper function to release the brush we set up to draw the text and image
-            style.ReleaseBrushes();
+            style.DisposeResources();
             itemClip.Dispose();
             itemClip = null;
             Graph.Clip = RegionPrev;
@@ -103,7 +103,7 @@ namespace Janus.Windows.ExplorerBar
             Rectangle bounds, bool isGroup)
         {
             if (disabledTextBrush == null)
-                disabledTextBrush = GraphicsHelper.CreateAlphaBrush(SystemColors.GrayText, alpha, alphaMode);
+                disabledTextBrush = JNSL.GetBrush(SystemColors.GrayText, alpha, alphaMode);
             if (disabledTextBrush != null)
                 graphics.DrawString(text, font, disabledTextBrush, bounds, format);
         }
@@ -148,18 +148,18 @@ namespace Janus.Windows.ExplorerBar
                 if (enableWindowsThemes != value)
                 {
                     enableWindowsThemes = value;
-                    UpdateLayout();
+                    RefreshLayout();
                 }
             }
         }
         protected override void OnPaint(PaintEventArgs e)
         {
-            ExplorerBarFormatStyle StylePrev = GetControlStyle();
+            ExplorerBarFormatStyle StylePrev = CreateDefaultAppearance();
 
             UpdateTheme();
             if (themeBuilder == null && enableWindowsThemes)
             {
-                themeBuilder = new ExplorerBarThemedObjectsCollection(themeImages.Images[0],
+                themeBuilder = new VisualRenderer(themeImages.Images[0],
                   themeImages.Images[1],
                   themeImages.Images[2]);
             }
@@ -192,11 +192,11 @@ namespace Janus.Windows.ExplorerBar
 
             DrawBorder(e.Graphics);
 
-            StylePrev.ReleaseBrushes();
+            StylePrev.DisposeResources();
 
             if (themeBuilder != null)
             {
-                themeBuilder.ReleaseStyleObjects();
+                themeBuilder.DisposeResources();
                 themeBuilder = null;
             }
 
@@ -205,19 +205,19 @@ namespace Janus.Windows.ExplorerBar
 
         internal void DrawBorder(Graphics graphics)
         {
-            if (GetEffectiveBorderStyle() == BorderStyle.None)
+            if (EffectiveBorderStyle == BorderStyle.None)
                 return;
-            ExplorerBarFormatStyle style = GetControlStyle();
+            ExplorerBarFormatStyle style = CreateDefaultAppearance();
             //Check if we need to draw border
             if (!IsThemedArea(ThemedArea.Border))
             {
                 //Draw border
                 Color color = BackColor;
-                innerBounds = JNSL.DrawBorder(graphics, color, flatBorderColor, ClientRectangle, GetEffectiveBorderStyle());
+                innerBounds = JNSL.DrawBorder(graphics, color, flatBorderColor, ClientRectangle, EffectiveBorderStyle);
                 return;
             }
             if (themeBuilder == null)
-                themeBuilder = new ExplorerBarThemedObjectsCollection(themeImages.Images[0],
+                themeBuilder = new VisualRenderer(themeImages.Images[0],
                   themeImages.Images[1],
                   themeImages.Images[2]);
 
@@ -225,25 +225,25 @@ namespace Janus.Windows.ExplorerBar
                 || (VisualStyleAreas.BorderStyle == VisualStyle.Default
                 && this.VisualStyle == VisualStyle.Office2003))
             {
-                Pen penBorder = new Pen(themeBuilder.InnerBorder);
+                Pen penBorder = new Pen(themeBuilder.borderColor);
                 innerBounds =
-                            GraphicsHelper.DrawRectangle(graphics, penBorder, ClientRectangle);
+                            JNSL.DrawBorder(graphics, penBorder, ClientRectangle);
                 penBorder.Dispose();
                 penBorder = null;
                 return;
             }
             //draw border
             innerBounds =
-                GraphicsHelper.DrawRectangle(graphics, themeBuilder.DropDownPen, ClientRectangle);
+                JNSL.DrawBorder(graphics, themeBuilder.BorderPen, ClientRectangle);
 
             //Draw the control's ClientRectangle highlight
             innerBounds =
-                GraphicsHelper.DrawRectangle(graphics, SystemPens.ControlLightLight, innerBounds);
+                JNSL.DrawBorder(graphics, SystemPens.ControlLightLight, innerBounds);
         }
 
         private void UpdateTheme()
         {
-            if (areaThemed != ThemedArea.None && ExplorerBarThemedObjectsCollection.IsVisualStylesSupported(this.VisualStyle == VisualStyle.Office2003))
+            if (areaThemed != ThemedArea.None && VisualRenderer.UsesVisualStyles(this.VisualStyle == VisualStyle.Office2003))
             {
                 UsingXPTheme = true;
                 return;
@@ -266,10 +266,10 @@ namespace Janus.Windows.ExplorerBar
                 if (effect != Effect.None && !DesignMode && !containersLaidOut && !spanningGroups)
                 {
                     if (group.Items.Count > 0)
-                        AnimateGroup(group);
+                        AnimateChangeGroup(group);
                 }
                 else
-                    UpdateLayout();
+                    RefreshLayout();
                 if (group.Expanded)
                     OnGroupExpanded(ge);
                 else
@@ -328,7 +328,7 @@ namespace Janus.Windows.ExplorerBar
                 && (HotGroup.State == ItemState.Selected || HotGroup.State == ItemState.SelectedFocus)
                 && HotGroup.Enabled)
             {
-                HotGroup.SelectItem(false);
+                HotGroup.HeaderPressed = false;
 
                 if (innerAreaPressed)
                 {
@@ -362,7 +362,7 @@ namespace Janus.Windows.ExplorerBar
                     if (eGroup.Expandable)
                     {
                         eGroup.Expanded = !(eGroup.Expanded);
-                        Invalidate(eGroup.FullRectangle);
+                        Invalidate(eGroup.HeaderBounds);
                     }
                     if (hoveringGroup != null)
                         HotGroup.State = ItemState.Focus;
@@ -399,7 +399,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 //Workaround to get Mouse down on Inactive Window.
                 if (selectable)
-                    GraphicsHelper.EnableHiddenform(this);
+                    JNSL.Focus(this);
                 ExplorerBarGroup group = GetGroup(e.X, e.Y);
                 if (group != null && group.Enabled && Enabled)
                 {
@@ -408,7 +408,7 @@ namespace Janus.Windows.ExplorerBar
                     group.State = ItemState.SelectedFocus;
 
                     if (innerAreaPressed)
-                        group.SelectItem(true);
+                        group.HeaderPressed = true;
                     else
                         SetHotGroup(group);
 
@@ -421,7 +421,7 @@ namespace Janus.Windows.ExplorerBar
 
                 if (HotItem != null &&
                     HotItem.Visible &&
-                    HotItem.ItemType == ExplorerBarItemType.Button &&
+                    HotItem.ItemType == ItemType.LinkButton &&
                     HotItem.Enabled &&
                     Enabled && HotItem.Group.Enabled && !HotItem.Container)
                 {
@@ -434,13 +434,13 @@ namespace Janus.Windows.ExplorerBar
         #region ChangeFormatStyle
         private ExplorerBarFormatStyle GetGroupStyle(ExplorerBarGroup group)
         {
-            ExplorerBarFormatStyle style = GetControlStyle();
-            ExplorerBarFormatStyle mergedStyle = style.Combine(groupsFormatStyle);
-            ExplorerBarFormatStyle newStyle = mergedStyle.Combine(group.FormatStyle);
+            ExplorerBarFormatStyle style = CreateDefaultAppearance();
+            ExplorerBarFormatStyle mergedStyle = style.Merge(groupsFormatStyle);
+            ExplorerBarFormatStyle newStyle = mergedStyle.Merge(group.FormatStyle);
             if (mergedStyle != newStyle)
-                mergedStyle.ReleaseBrushes();
+                mergedStyle.DisposeResources();
             if (style != newStyle)
-                style.ReleaseBrushes();
+                style.DisposeResources();
             return newStyle;
         }
         #endregion
@@ -456,10 +456,10 @@ namespace Janus.Windows.ExplorerBar
                 Rectangle rcBounds = Rectangle.Empty;
                 if (hoveringGroup != null)
                 {
-                    HotGroup.SelectItem(false);
-                    hoveringGroup.IsItemActive = false;
+                    HotGroup.HeaderPressed = false;
+                    hoveringGroup.HeaderHot = false;
                     hoveringGroup.State = ItemState.Normal;
-                    rcBounds = hoveringGroup.FullRectangle;
+                    rcBounds = hoveringGroup.HeaderBounds;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
                 }
@@ -470,9 +470,9 @@ namespace Janus.Windows.ExplorerBar
                 {
                     if (hoveringGroup.State != ItemState.Selected
                         && hoveringGroup.State != ItemState.SelectedFocus
-                        && !hoveringGroup.IsItemActive)
+                        && !hoveringGroup.HeaderHot)
                         hoveringGroup.State = ItemState.Focus;
-                    rcBounds = hoveringGroup.FullRectangle;
+                    rcBounds = hoveringGroup.HeaderBounds;
                     rcBounds.Inflate(1, 1);
                     Invalidate(rcBounds);
                 }
@@ -480,12 +480,12 @@ namespace Janus.Windows.ExplorerBar
             else
                 if (hoveringGroup != null && hoveringGroup.State != ItemState.SelectedFocus)
                 {
-                    if (nHotGroup.IsItemActive || innerAreaPressed)
+                    if (nHotGroup.HeaderHot || innerAreaPressed)
                         hoveringGroup.State = ItemState.Normal;
                     else
                     {
                         hoveringGroup.State = ItemState.Focus;
-                        Rectangle rcBounds = hoveringGroup.FullRectangle;
+                        Rectangle rcBounds = hoveringGroup.HeaderBounds;
                         rcBounds.Inflate(1, 1);
                         Invalidate(rcBounds);
                     }
@@ -506,7 +506,7 @@ namespace Janus.Windows.ExplorerBar
                 if (activeItem != null)
                 {
                     if (!ActiveItem.Container && !Focused)
-                        GraphicsHelper.EnableHiddenform(this);
+                        JNSL.Focus(this);
                     activeGroup = null;
                 }
                 SelectedItem = nSelItem;
@@ -611,7 +611,7 @@ namespace Janus.Windows.ExplorerBar
                 if (e.Button == MouseButtons.Left)
                 {
                     if (innerAreaPressed)
-                        gb.SelectItem(gb.InnerAreaBounds.Contains(e.X, e.Y));
+                        gb.HeaderPressed = gb.InnerAreaBounds.Contains(e.X, e.Y);
                     else
                         gb.State = ItemState.SelectedFocus;
                 }
@@ -619,7 +619,7 @@ namespace Janus.Windows.ExplorerBar
                 SetHotItem(null);
 
                 //Mark the group we are hovering over
-                gb.IsItemActive = (gb.InnerAreaBounds.Contains(e.X, e.Y));
+                gb.HeaderHot = (gb.InnerAreaBounds.Contains(e.X, e.Y));
 
                 SetHotGroup(gb);
             }
@@ -667,7 +667,7 @@ namespace Janus.Windows.ExplorerBar
         }
         private void CreateTip(string text)
         {
-            if (InnerContainer == null || InnerContainer.ContainsFocus)
+            if (Form == null || Form.ContainsFocus)
             {
                 if (enableToolTips)
                 {
@@ -715,9 +715,9 @@ namespace Janus.Windows.ExplorerBar
             HitTest hitTest;
             foreach (ExplorerBarGroup group in groups)
             {
-                if (group.FullRectangle.Contains(pt))
+                if (group.HeaderBounds.Contains(pt))
                     hitTest = Janus.Windows.ExplorerBar.HitTest.ExplorerBarGroup;
-                else if (group.DrawRectangle.Contains(pt))
+                else if (group.ContainerBounds.Contains(pt))
                     hitTest = Janus.Windows.ExplorerBar.HitTest.ExplorerBarItem;
                 else
                     continue;
@@ -807,7 +807,7 @@ namespace Janus.Windows.ExplorerBar
             foreach (ExplorerBarGroup group in groups)
             {
                 if (group.Visible &&
-                    group.FullRectangle.Contains(x, y))
+                    group.HeaderBounds.Contains(x, y))
                 {
                     return group;
                 }

@@ -120,8 +120,8 @@ namespace Janus.Windows.ExplorerBar
 		private AlphaMode backColorApha = AlphaMode.Opaque;
 		private AlphaMode backColorAlphaMode = AlphaMode.Empty;
 		private AlphaMode foreColorAlphaMode = AlphaMode.Empty;
-		private ExplorerBarItem currentItem;
-		private ExplorerBarGroup currentGroup;
+		internal ExplorerBarItem currentItem;
+		internal ExplorerBarGroup currentGroup;
 		private ExplorerBarItem selectedItem;
 		private bool keepSelection;
 		private Form parentForm;
@@ -145,7 +145,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// Fields are set before the styles and components so that InitializeComponent sees the
 			// defaults.
-			InitializeFields();
+			InitializeMembers();
 
 			// The control does not take the focus.
 			this.SetStyle(ControlStyles.Selectable, false);
@@ -162,13 +162,13 @@ namespace Janus.Windows.ExplorerBar
 			// Ignores WM_ERASEBKGND to reduce flicker.
 			this.SetStyle(ControlStyles.AllPaintingInWmPaint, true);
 
-			InitializeComponent();
+			InitializeImageList();
             
             // Images.
             CreateDefaultImages();
 
 			// Runs last, after the components and default images exist.
-			CompleteInitialization();
+			ValidateLicense();
 		}
 
 		private void CreateDefaultImages()
@@ -201,7 +201,7 @@ namespace Janus.Windows.ExplorerBar
 		void IJanusXmlLayoutsSupport.Deserialize(
 			JanusLayoutReader info)
 		{
-			Deserialize(info);
+			DeserializeAux(info);
 		}
 
         void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
@@ -577,7 +577,7 @@ namespace Janus.Windows.ExplorerBar
 	        // raised.
 	        if (cloneLayout == null || cloneLayout.LayoutString == "")
 	        {
-	            Deserialize(new JanusLayoutReader());
+	            DeserializeAux(new JanusLayoutReader());
 	        }
 	        else
 	        {
@@ -630,7 +630,7 @@ namespace Janus.Windows.ExplorerBar
 			// CurrentLayout, which rejects layouts owned elsewhere.
 			ExplorerBarLayout layout = new ExplorerBarLayout();
 			JanusLayoutWriter info = new JanusLayoutWriter();
-			SerializeLayout(info);
+			Serialize(info);
 			JanusLayoutWriter.StoreInLayout("Root", info, layout);
 			return layout;
 		}

@@ -107,7 +107,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 if (group != null && group.groupIsExpanding && group.Visible)
                 {
-                    if (!owner.isFlatBorder(group))
+                    if (!owner.UseFlatBorder(group))
                     {
                         group.ContainerHeight = this.Height;
                     }
@@ -118,13 +118,13 @@ namespace Janus.Windows.ExplorerBar
                     }
 
                     // Update it in the CollectionControl
-                    owner.processCollectionItems();
+                    owner.RefreshLayout();
                 }
                 else if (item != null && item.Visible &&
                         item.Group != null && item.Group.groupIsExpanding)
                 {
                     item.ContainerHeight = this.Height;
-                    owner.processCollectionItems();
+                    owner.RefreshLayout();
                 }
             }
 
@@ -176,11 +176,11 @@ namespace Janus.Windows.ExplorerBar
                 if (group != null)
                 {
                     // Events.
-                    if (owner.IsOwnerDrawn(OwnerDrawnArea.Item))
+                    if (owner.IsOwnerDrawnArea(OwnerDrawnArea.Item))
                     {
                         // Draw the group container background.
-                        DrawExplorerBarAreaEventArgs arg = new DrawExplorerBarAreaEventArgs(e.Graphics, owner, ExplorerBarArea.Items, group.ContainerRectangle, group);
-                        owner.OnDrawArea(arg);
+                        DrawExplorerBarAreaEventArgs arg = new DrawExplorerBarAreaEventArgs(e.Graphics, owner, ExplorerBarArea.Items, group.ContainerBounds, group);
+                        owner.RenderBackgroundSurface(arg);
                         handled = arg.Handled;
                     }
 
@@ -191,28 +191,28 @@ namespace Janus.Windows.ExplorerBar
                         if (_formatStyle.BackgroundThemeStyle == BackgroundThemeStyle.None) _formatStyle.BackgroundThemeStyle = owner.BackgroundThemeStyle;
 
                         // Paint the background of the container.
-                        if (!owner.IsRenderedClient(ThemedArea.Items) ||
+                        if (!owner.IsThemedArea(ThemedArea.Items) ||
                                 _formatStyle.BackgroundThemeStyle == BackgroundThemeStyle.None)
                         {
                             _formatStyle.BackColorAlphaMode = AlphaMode.Opaque;
-                            owner.PaintGroupContainer(e.Graphics, group, this.ClientRectangle, this._formatStyle.GetStyleBackground(this.ClientRectangle), e.ClipRectangle);
+                            owner.DrawGroupBackground(e.Graphics, group, this.ClientRectangle, this._formatStyle.GetBackgroundBrush(this.ClientRectangle), e.ClipRectangle);
                         }
                         else
                         {
-                            owner.paintThemedArea(e.Graphics, _formatStyle.BackgroundThemeStyle,
+                            owner.DrawControlBackground(e.Graphics, _formatStyle.BackgroundThemeStyle,
                                  this.ClientRectangle, this.ClientRectangle,
                                 ExplorerArea.Items, false, false, isEnabled, false);
                         }
-                        group.WatermarkImage.Draw(e.Graphics, this.ClientRectangle);
+                        group.WatermarkImage.RenderImage(e.Graphics, this.ClientRectangle);
                     }
                 }
                 else if (item != null)
                 {
 					// Events.
-					if (owner.IsOwnerDrawn(OwnerDrawnArea.Item))
+					if (owner.IsOwnerDrawnArea(OwnerDrawnArea.Item))
 					{
-						DrawExplorerBarAreaEventArgs arg = new DrawExplorerBarAreaEventArgs(e.Graphics, owner, ExplorerBarArea.Items, Item.ClientRectangle, Group);
-						owner.OnDrawArea(arg);
+						DrawExplorerBarAreaEventArgs arg = new DrawExplorerBarAreaEventArgs(e.Graphics, owner, ExplorerBarArea.Items, Item.Bounds, Group);
+						owner.RenderBackgroundSurface(arg);
 						handled = arg.Handled;
 					}
 
@@ -225,20 +225,20 @@ namespace Janus.Windows.ExplorerBar
                         if (_formatStyle.BackgroundThemeStyle == BackgroundThemeStyle.None) _formatStyle.BackgroundThemeStyle = owner.BackgroundThemeStyle;
 
                         // Paint the background of the container.
-                        if (!owner.IsRenderedClient(ThemedArea.Items) ||
+                        if (!owner.IsThemedArea(ThemedArea.Items) ||
                                 _formatStyle.BackgroundThemeStyle == BackgroundThemeStyle.None)
                         {
                             _formatStyle.BackColorAlphaMode = AlphaMode.Opaque;
-                            owner.PaintGroupContainer(e.Graphics, item.Group, clientRectangle, 
-                                this._formatStyle.GetStyleBackground(clientRectangle), e.ClipRectangle);
+                            owner.DrawGroupBackground(e.Graphics, item.Group, clientRectangle, 
+                                this._formatStyle.GetBackgroundBrush(clientRectangle), e.ClipRectangle);
                         }
                         else
                         {
-                            owner.paintThemedArea(e.Graphics, _formatStyle.BackgroundThemeStyle,
+                            owner.DrawControlBackground(e.Graphics, _formatStyle.BackgroundThemeStyle,
                                 clientRectangle, this.ClientRectangle,
                                 ExplorerArea.Items, false, false, isEnabled, false);
                         }
-                        item.Group.WatermarkImage.Draw(e.Graphics, clientRectangle);
+                        item.Group.WatermarkImage.RenderImage(e.Graphics, clientRectangle);
                     }
                 }
 
@@ -260,14 +260,14 @@ namespace Janus.Windows.ExplorerBar
         {
             if (group != null && group.Container)
             {
-                group.groupContainer = null;
+                group.lw = null;
                 group.Container = false;
-                owner.removeGroupControl(group);
+                owner.AddContainer(group);
                 owner.Update();
                 group = null;
             }
 
-			if (ContainsFocus) owner.SetFocusSafe();
+			if (ContainsFocus) JNSL.Focus(owner);
 
             // Fixed : When we go out of the ExplorerBar designer mode, and no ExplorerBarContainerControl
             // was yet missing AND we resize the container before this last instruction, the ExBar crashes 

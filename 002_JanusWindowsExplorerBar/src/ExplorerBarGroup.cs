@@ -16,7 +16,7 @@ namespace Janus.Windows.ExplorerBar
 	/// </summary>
 	[TypeConverter(typeof(ExplorerBarGroupConverter))]
 	[DefaultProperty("Text")]
-	public partial class ExplorerBarGroup : ExplorerBarBase, IJanusXmlLayoutsSupport
+	public partial class ExplorerBarGroup : ExplorerBarBase, IJanusXmlLayoutsSupport, IExplorerBarOwner
 	{
 		#region Private Members
 
@@ -66,6 +66,11 @@ namespace Janus.Windows.ExplorerBar
 		internal int k = 1;
 		private ExplorerBarFormatStyle formatStyle;
 		private ExplorerBarFormatStyle itemsFormatStyle;
+		private Rectangle expandButtonBounds = Rectangle.Empty;
+		private Rectangle closeButtonBounds = Rectangle.Empty;
+		internal bool _collapsed;
+		internal bool groupIsExpanding;
+		internal int colStart;
 
 		#endregion
 
@@ -597,11 +602,70 @@ namespace Janus.Windows.ExplorerBar
 			{
 				if (this.headerBounds!=value)
 				{
-					// Setting the same bounds again does no work; new bounds trigger sg.
+					// Setting the same bounds again does no work; new bounds lay the header out again.
 					this.headerBounds=value;
-					this.sg();
+					this.LayoutHeader();
 				}
 			}
+		}
+
+		/// <summary>
+		/// Places the parts of the header inside its bounds: the close button and then the expand
+		/// button (15 pixels square, the size of the bar's button images) on the
+		/// EffectiveButtonAlignment side, the image (16 pixels square) and then the text from the
+		/// other side.
+		/// </summary>
+		internal void LayoutHeader()
+		{
+			Rectangle r = this.headerBounds;
+			const int button = 15;
+			bool right = this.EffectiveButtonAlignment == ButtonAlignment.Right;
+			int top = r.Top + (r.Height - button) / 2;
+			int edge = right ? r.Right - 4 : r.Left + 4;
+			this.closeButtonBounds = Rectangle.Empty;
+			this.expandButtonBounds = Rectangle.Empty;
+			if (r.IsEmpty)
+			{
+				this.imageBounds = Rectangle.Empty;
+				this.textBounds = Rectangle.Empty;
+				return;
+			}
+			if (this.showCloseButton)
+			{
+				this.closeButtonBounds = new Rectangle(right ? edge - button : edge, top, button, button);
+				edge += right ? -(button + 2) : button + 2;
+			}
+			if (this.expandable)
+			{
+				this.expandButtonBounds = new Rectangle(right ? edge - button : edge, top, button, button);
+				edge += right ? -(button + 2) : button + 2;
+			}
+			int textLeft = right ? r.Left + 6 : edge;
+			int textRight = right ? edge : r.Right - 6;
+			this.imageBounds = Rectangle.Empty;
+			if (this.image != null || this.icon != null || this.imageIndex >= 0)
+			{
+				this.imageBounds = new Rectangle(textLeft, r.Top + (r.Height - 16) / 2, 16, 16);
+				textLeft += 16 + 4;
+			}
+			this.textBounds = Rectangle.FromLTRB(textLeft, r.Top, Math.Max(textLeft, textRight), r.Bottom);
+		}
+
+		/// <summary>
+		/// The bounds of the expand button in the header; empty when the group is not expandable.
+		/// </summary>
+		internal Rectangle ExpandButtonRect
+		{
+			get { return this.expandButtonBounds; }
+		}
+
+		/// <summary>
+		/// The bounds of the close button in the header; empty when it is not shown. A click that
+		/// starts and ends there closes the group.
+		/// </summary>
+		internal Rectangle InnerAreaBounds
+		{
+			get { return this.closeButtonBounds; }
 		}
 
 		/// <summary>
@@ -643,8 +707,8 @@ namespace Janus.Windows.ExplorerBar
 				if (this.buttonAlignment != value)
 				{
 					this.buttonAlignment=value;
-					// The header-related sg is called before sf.
-					sg();
+					// The header is laid out again before the redraw.
+					LayoutHeader();
 					this.sf();
 				}
 			}
@@ -1075,7 +1139,7 @@ namespace Janus.Windows.ExplorerBar
 			// kept elsewhere no longer points back here; the next read of FormatStyle then creates
 			// a fresh, empty style.
 			if (this.formatStyle != null)
-				this.formatStyle.kp = null;
+				this.formatStyle.owner = null;
 			this.formatStyle = null;
 		}
 
@@ -1095,7 +1159,7 @@ namespace Janus.Windows.ExplorerBar
 					// this setter does not write the field itself. Without a collection, the value
 					// is stored directly.
 					if (this.ls!=null)
-						ls.d(this);
+						ls.ToggleExpanded(this);
 					else
 						this.nb = value;
 				}
@@ -1158,7 +1222,7 @@ namespace Janus.Windows.ExplorerBar
 			// kept elsewhere no longer points back here; the next read of ItemsFormatStyle then
 			// creates a fresh, empty style.
 			if (this.itemsFormatStyle != null)
-				this.itemsFormatStyle.kp = null;
+				this.itemsFormatStyle.owner = null;
 			this.itemsFormatStyle = null;
 		}
 		public bool ShouldSerializeItemsFormatStyle()

@@ -17,7 +17,7 @@ namespace Janus.Windows.ExplorerBar
     /// </summary>
     [TypeConverter(typeof(ExplorerBarItemConverter))]
     [DefaultProperty("Text")]
-    public class ExplorerBarItem : JanusUIElement, IJanusXmlLayoutsSupport
+    public class ExplorerBarItem : JanusUIElement, IJanusXmlLayoutsSupport, IExplorerBarOwner
     {
         #region Private Members
         internal ExplorerBarItemCollection owner;
@@ -37,7 +37,17 @@ namespace Janus.Windows.ExplorerBar
         private int _width;
 
         private ExplorerBarFormatStyle _formatStyle;
+        internal ItemState _state = ItemState.Normal;
+        private bool textWrapped;
         #endregion
+
+        /// <summary>
+        /// Records whether the last measure laid the text out on more than one line.
+        /// </summary>
+        internal void SetTextWrapped(bool value)
+        {
+            textWrapped = value;
+        }
 
         #region Janus XML Layouts Support
 
@@ -937,8 +947,8 @@ namespace Janus.Windows.ExplorerBar
                     // linked here.
                     if ((owner != null) && (_containerControl != null))
                     {
-                        _containerControl.parent = this.ExplorerBar;
-                        _containerControl.owner = this;
+                        _containerControl.owner = this.ExplorerBar;
+                        _containerControl.item = this;
                     }
                     OnAppearanceChanging();
                 }
@@ -1162,7 +1172,7 @@ namespace Janus.Windows.ExplorerBar
         {
             if (owner != null)
             {
-                owner.UpdateItemWidth();
+                owner.NotifyItemsChanged();
             }
         }
 
@@ -1174,7 +1184,7 @@ namespace Janus.Windows.ExplorerBar
         {
             if (owner != null)
             {
-                owner.OnAppearanceChanging();
+                owner.NotifyGroup();
             }
         }
         #endregion
@@ -1186,7 +1196,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // An item not placed in an ExplorerBar raises no click.
             if (ExplorerBar != null)
-                ExplorerBar.OnItemClick(this);
+                ExplorerBar.FireItemClick(this);
         }
 
         #region Advanced Properties
@@ -1244,7 +1254,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // The old style is detached from this item before being replaced, so it no longer
             // refers back to it.
-            if (_formatStyle != null) _formatStyle.Parent = null;
+            if (_formatStyle != null) _formatStyle.owner = null;
             _formatStyle = new ExplorerBarFormatStyle(this);
         }
 
@@ -1256,7 +1266,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // A style that was never created or holds only defaults is not saved, both by the
             // forms designer and by the XML layout writer.
-            return _formatStyle != null && !_formatStyle.IsEmpty();
+            return _formatStyle != null && !_formatStyle.IsEmpty;
         }
         #endregion
     }

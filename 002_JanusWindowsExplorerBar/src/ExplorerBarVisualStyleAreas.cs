@@ -229,7 +229,7 @@ namespace Janus.Windows.ExplorerBar
             // A null bar, as when no bar was passed in, makes style changes update only the stored
             // value.
             if (this._explorerBar != null)
-                this._explorerBar.RefreshArea(area);
+                this._explorerBar.ApplyVisualStyle(area);
         }
     }
 }

@@ -537,14 +537,14 @@ namespace Janus.Windows.ExplorerBar
 					{
 						// Under the Office 2003 themed look the theme background colour is used;
 						// otherwise the system dark control colour.
-						if (this.ExplorerBar != null && this.ExplorerBar.ThemedAreas != ExplorerBarThemedArea.None
-							&& VisualRenderer.IsOffice11(this.ExplorerBar.VisualStyle == VisualStyle.Office2003))
+						if (this.ExplorerBar != null && this.ExplorerBar.ThemedAreas != ThemedArea.None
+							&& VisualRenderer.UsesVisualStyles(this.ExplorerBar.VisualStyle == VisualStyle.Office2003))
                         {
                             VisualRenderer visualStyle = new VisualRenderer(null, null, null);
-							toWash = visualStyle.BackgroundColor;
+							toWash = visualStyle.GroupBackColor;
 							// The style object is created only to read one colour and is freed at
 							// once.
-							visualStyle.FreeResources();
+							visualStyle.DisposeResources();
 							visualStyle = null;
                         }
 						else

@@ -52,7 +52,7 @@ namespace Janus.Windows.ExplorerBar
                     }
                 }
             }
-            editor.BorderStyle = BorderStyle.None;
+            editor.BorderStyle = System.Windows.Forms.BorderStyle.None;
         }
 
         public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)

@@ -50,7 +50,7 @@ namespace Janus.Windows.ExplorerBar
         {
             if (explorerBar != null)
             {
-                explorerBar.a(e.Graphics);
+                explorerBar.DrawBorder(e.Graphics);
             }
         }
 

@@ -8,13 +8,21 @@ namespace Janus.Windows.ExplorerBar
 
 namespace Janus.Windows.ExplorerBar
 {
-	/// <summary>What a group shares with the items of the bar.</summary>
+	/// <summary>What a group shares with the items of the bar: an id of its own, by which the bar
+	/// tells whether the mouse moved on to another group.</summary>
 	public abstract class ExplorerBarBase
 	{
+		private static int lastInstanceID;
+
+		internal readonly int InstanceID = System.Threading.Interlocked.Increment(ref lastInstanceID);
 	}
 
-	/// <summary>What an item shares with the groups of the bar.</summary>
+	/// <summary>What an item shares with the groups of the bar: an id of its own, by which the bar
+	/// tells whether the mouse moved on to another item.</summary>
 	public abstract class JanusUIElement
 	{
+		private static int lastInstanceID;
+
+		internal readonly int InstanceID = System.Threading.Interlocked.Increment(ref lastInstanceID);
 	}
 }

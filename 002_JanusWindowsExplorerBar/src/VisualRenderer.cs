@@ -966,5 +966,95 @@ namespace Janus.Windows.ExplorerBar
 			g.DrawImage(img, paintRect2, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, imgAtrb);
 		}
 		#endregion
+
+		#region Backgrounds drawn for the ExplorerBar
+		/// <summary>
+		/// Top color of the themed control background.
+		/// </summary>
+		internal Color BackgroundStartColor
+		{
+			get { return lightColor; }
+		}
+
+		/// <summary>
+		/// Bottom color of the themed control background.
+		/// </summary>
+		internal Color BackgroundEndColor
+		{
+			get { return buttonFaceColor; }
+		}
+
+		/// <summary>
+		/// Background color of the themed items area.
+		/// </summary>
+		internal Color GetItemsBackColor()
+		{
+			return GroupBackColor;
+		}
+
+		/// <summary>
+		/// A new brush of the themed item text; the caller disposes it.
+		/// </summary>
+		internal Brush GetItemColor(bool isSelected)
+		{
+			return new SolidBrush(isSelected ? normalHeaderHotTextColor : buttonTextColor);
+		}
+
+		/// <summary>
+		/// Fills fillRect with the header gradient (the special header color for a special group)
+		/// laid over gradientRect, at the given alpha.
+		/// </summary>
+		internal void DrawGradientBackground(Graphics g, Rectangle gradientRect, Rectangle fillRect, bool special, int alpha)
+		{
+			Color first = special ? specialHeaderColor : headerGradientStart;
+			Color second = special ? office2003DarkColor : headerGradientEnd;
+			FillGradient(g, gradientRect, fillRect, first, second, alpha);
+		}
+
+		/// <summary>
+		/// The header gradient from bottom to top.
+		/// </summary>
+		internal void DrawInvertedGradientBackground(Graphics g, Rectangle gradientRect, Rectangle fillRect, bool special, int alpha)
+		{
+			Color first = special ? specialHeaderColor : headerGradientStart;
+			Color second = special ? office2003DarkColor : headerGradientEnd;
+			FillGradient(g, gradientRect, fillRect, second, first, alpha);
+		}
+
+		/// <summary>
+		/// Fills rectFill with the control background gradient laid over rectGradient.
+		/// </summary>
+		internal void DrawControlBackground(Graphics g, Rectangle rectGradient, Rectangle rectFill, VisualStyle aVisualStyle)
+		{
+			if (aVisualStyle == VisualStyle.Office2003)
+				FillGradient(g, rectGradient, rectFill, office2003LightColor, office2003MediumColor, 255);
+			else
+				FillGradient(g, rectGradient, rectFill, lightColor, buttonFaceColor, 255);
+		}
+
+		/// <summary>
+		/// Fills a header with the inverted header gradient: the selected colors while it is
+		/// pressed or selected, the control color while it is disabled.
+		/// </summary>
+		internal void DrawInvertedHeader(Graphics g, Rectangle rect, bool special, bool pressed, bool selected, bool enabled)
+		{
+			if (!enabled)
+				FillGradient(g, rect, rect, SystemColors.Control, SystemColors.Control, 255);
+			else if (pressed || selected)
+				FillGradient(g, rect, rect, selectedGradientEnd, selectedGradientStart, 255);
+			else
+				DrawInvertedGradientBackground(g, rect, rect, special, 255);
+		}
+
+		private static void FillGradient(Graphics g, Rectangle gradientRect, Rectangle fillRect, Color first, Color second, int alpha)
+		{
+			if (gradientRect.Width <= 0 || gradientRect.Height <= 0 || fillRect.Width <= 0 || fillRect.Height <= 0)
+				return;
+			using (Brush brush = new LinearGradientBrush(gradientRect, Color.FromArgb(alpha, first), Color.FromArgb(alpha, second), 90f))
+			{
+				g.FillRectangle(brush, fillRect);
+			}
+		}
+		#endregion
 	} // End of class
 } // End of namespace

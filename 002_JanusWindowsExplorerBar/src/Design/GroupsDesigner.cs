@@ -375,7 +375,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 // item objects.
                 foreach (ExplorerBarItem item in g.Items)
                 {
-                    ExplorerBarItem NewItem = item.se();
+                    ExplorerBarItem NewItem = item.Clone();
                     g1.Items.Add(NewItem);
                 }
                 gs.Add(g1);

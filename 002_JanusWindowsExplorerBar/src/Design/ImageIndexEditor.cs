@@ -36,12 +36,12 @@ namespace Janus.Windows.ExplorerBar.Design
 			imageList = explorerBar.ImageList;
 
 			//First one is for None (-1)
-			editor.Items.Add(new ObjectNamePair(-1, "(None)"));
+			editor.Items.Add(new ON(-1, "(None)"));
 			if(imageList != null)
 			{
 				for(int i=0; i < imageList.Images.Count; i++)
 				{
-					editor.Items.Add(new ObjectNamePair(i, "Image " + i));
+					editor.Items.Add(new ON(i, "Image " + i));
 					if(i == imageIndex)
 					{
 						selection = editor.Items.Count -1;
@@ -54,7 +54,7 @@ namespace Janus.Windows.ExplorerBar.Design
 			else
 				editor.SelectedIndex = selection;
 
-			editor.BorderStyle = BorderStyle.None;
+			editor.BorderStyle = System.Windows.Forms.BorderStyle.None;
 		}
 		
 		public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
@@ -81,7 +81,7 @@ namespace Janus.Windows.ExplorerBar.Design
 					// Blocks until the drop-down closes; the selection then becomes the new value,
 					// so closing without a click keeps the preselected entry.
 					iEditor.DropDownControl(editor);
-					value = ((ObjectNamePair)editor.SelectedItem).Object;
+					value = ((ON)editor.SelectedItem).Object;
 				}
 			}
 			return value;
@@ -190,7 +190,7 @@ namespace Janus.Windows.ExplorerBar.Design
             // painted.
             if (e.Index != -1)
             {
-                ObjectNamePair objectNamePair = (ObjectNamePair)((ListBox)sender).Items[e.Index];
+                ON objectNamePair = (ON)((ListBox)sender).Items[e.Index];
                 int imageIndex = (int)objectNamePair.Object;
                 DrawImage(e.Graphics, e.Bounds, imageIndex, e.ForeColor, imageList);
             }
