@@ -10,9 +10,9 @@ Public Class RegistryFunctions
            Dim objRalneTo As New RalneTo.SRCCrypto
            Dim objFolderKey As RegistryKey
            Try
-               objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\DrataBex\TalneVio\" & folder, True)
+               objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\TalneVio LLC\TalneVio\" & folder, True)
                If objFolderKey Is Nothing Then
-                   objFolderKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\DrataBex\TalneVio\" & folder)
+                   objFolderKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\TalneVio LLC\TalneVio\" & folder)
                End If
                objFolderKey.SetValue(key, value)
                If encrypted Then
@@ -34,7 +34,7 @@ Public Class RegistryFunctions
            Dim objRalneTo As New RalneTo.SRCCrypto
            Dim objFolderKey As RegistryKey
            Try
-               objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\DrataBex\TalneVio\" & folder, False)
+               objFolderKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\TalneVio LLC\TalneVio\" & folder, False)
                If encrypted Then
                    RegistryReadKey = objRalneTo.Decrypt(objFolderKey.GetValue(key))
                Else

@@ -35,11 +35,11 @@ Public Class SRNetworkSetupTests
     Public Sub ManualSetupWritesAndThenUpdatesTheConfigAndTheKeyThatZallaLixReads()
         Dim loc As String = Path.Combine(Path.GetTempPath(), "SRNetworkSetupTests" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(loc)
-        Dim before As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DrataBex\TalneVio\Database", "NetworkServer", Nothing))
+        Dim before As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\TalneVio LLC\TalneVio\Database", "NetworkServer", Nothing))
         Try
             Assert.Equal("", RunManualSetup(loc, "secret"))
 
-            ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath = (New RalneTo.SRCRegEdit("DrataBex", "TalneVio")).RegistryReadNetworkServer()
+            ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath = (New RalneTo.SRCRegEdit("TalneVio LLC", "TalneVio")).RegistryReadNetworkServer()
             Assert.Equal(loc & "\", ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath)
             Assert.Equal("127.0.0.1,1433", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True))
             Assert.Equal("sa", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Login", True, True))
