@@ -61,7 +61,7 @@ namespace Janus.Windows.ExplorerBar
             // The cast to ExplorerArea keeps the numeric value, so ExplorerBarArea and
             // ExplorerArea must keep matching values. This runs the default drawing whatever
             // Handled says.
-            this.explorer.DrawBackground(graphics, (ExplorerArea)context, itemDrawn);
+            this.explorer.DrawSurfaceArea(graphics, (ExplorerArea)context, itemDrawn);
         }
 
 		/// <summary>

@@ -175,7 +175,7 @@ namespace Janus.Windows.ExplorerBar
 				if (pv != null)
 					pv.DeserializeObject(this.layouts);
 
-				ExplorerBarLayout layout = this.layouts.GetCurrentLayout();
+				ExplorerBarLayout layout = this.layouts.GetNormalLayout();
 				if (layout != null)
 					this.CurrentLayout = layout;
 				else

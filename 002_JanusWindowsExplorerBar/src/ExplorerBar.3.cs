@@ -43,7 +43,7 @@ namespace Janus.Windows.ExplorerBar
                     // images.
                     if (this.themeBuilder == null) this.themeBuilder = new VisualRenderer(this.themeImages.Images[0], this.themeImages.Images[1], this.themeImages.Images[2]);
                     // just call the function that would call a different method for each "VisualStyle"
-                    DrawBackground(g, this.BackgroundThemeStyle, this.innerBounds, view, ExplorerArea.Background, false, false, this.Enabled, false);
+                    DrawControlBackground(g, this.BackgroundThemeStyle, this.innerBounds, view, ExplorerArea.Background, false, false, this.Enabled, false);
                 }
                 else
                 {

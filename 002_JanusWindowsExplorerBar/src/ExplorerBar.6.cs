@@ -133,9 +133,9 @@ namespace Janus.Windows.ExplorerBar
                 {
                     areaThemed = value;
                     if ((areaThemed & ThemedArea.ScrollBar) != 0)
-                        ScrollBarStyle.Enabled = true;
+                        ScrollBarStyle.SetUseFlatFocusRectangles(true);
                     else
-                        ScrollBarStyle.Enabled = false;
+                        ScrollBarStyle.SetUseFlatFocusRectangles(false);
                     Invalidate(true);
                 }
             }

@@ -237,9 +237,9 @@ namespace Janus.Windows.ExplorerBar
             {
                 // The collection's active layout replaces any layout assigned while initializing.
                 // LayoutLoad is raised even when it is null.
-                this.currentLayout = this.layouts.GetActiveLayout();
+                this.currentLayout = this.layouts.GetNormalLayout();
                 if (this.currentLayout != null)
-                    this.currentLayout.BindTo(this);
+                    this.currentLayout.OwnerExplorerBar = (this);
                               
                 OnLayoutLoad(EventArgs.Empty);
                 
@@ -431,12 +431,10 @@ namespace Janus.Windows.ExplorerBar
 		{
 			switch (feature)
 			{
-                case ControlSupportedFeature.GeneralHeaderBackground:
-				case ControlSupportedFeature.HoverForeColorDisabled:
 				case ControlSupportedFeature.ImageList:
                 case ControlSupportedFeature.LargeImageList:
-				case ControlSupportedFeature.PredefinedThemes:
-				case ControlSupportedFeature.SupportWatermarkImage:
+				case ControlSupportedFeature.PredefinedStyles:
+				case ControlSupportedFeature.WatermarkImage:
 					return true;
 				default:
 					return	false;
@@ -524,9 +522,9 @@ namespace Janus.Windows.ExplorerBar
 			{
 				// The layout must belong to this control's Layouts and be loaded. A layout built
 				// elsewhere is rejected before any state changes.
-				if (value != null && value.Owner != this)
+				if (value != null && value.GetExplorerBar() != this)
 					throw new InvalidOperationException("The layout should be a member of this Control Layouts collection.");
-				if (value!=null && !value.IsLoaded)
+				if (value!=null && !value.IsResolvable)
 					throw new InvalidOperationException("The layout data is inconsistent, it cannot be loaded. Try to get the layout from the Control Layout Collection (" +
 						"ControlName.Layouts[LayoutKey or LayoutIndex]).");
 				// Assigning the same layout again does nothing and raises no events.
@@ -542,13 +540,13 @@ namespace Janus.Windows.ExplorerBar
 					{
 						// The old layout is unbound and its SendToBack cleared before the new one
 						// is bound, so at most one layout is bound to this control.
-						currentLayout.BindTo(null);
-                        currentLayout.SendToBack = false;
+						currentLayout.OwnerExplorerBar = (null);
+                        currentLayout.isCurrentLayout = false;
 					}
 					currentLayout = value;
 					if (currentLayout!=null)
 					{
-					    currentLayout.BindTo(this);
+					    currentLayout.OwnerExplorerBar = (this);
 					}
 
 				    // During BeginInit/EndInit only the binding changes. Properties are not
@@ -570,7 +568,7 @@ namespace Janus.Windows.ExplorerBar
 	        initialLayout = currentLayout;
 	        ExplorerBarLayout cloneLayout = null;
 	        if (currentLayout != null)
-	            cloneLayout = currentLayout.CloneAndBindTo();
+	            cloneLayout = currentLayout.GetResolvedLayout();
 
 	        // With no current layout, or one whose LayoutString is empty, an empty reader goes to
 	        // Deserialize instead of a "Root" entry being read, and Update and LayoutLoad are not
@@ -608,12 +606,12 @@ namespace Janus.Windows.ExplorerBar
 			// A null layout and one with an empty LayoutString both raise ArgumentNullException.
 			if (layout == null || layout.LayoutString == "")
 				throw new ArgumentNullException();
-			if (!layout.IsLoaded)
+			if (!layout.IsResolvable)
 				throw new InvalidOperationException("The layout data is inconsistent, it cannot be loaded. Try to get the layout from the Control Layout Collection (" + 
 					"ControlName.Layouts[LayoutKey or LayoutIndex]).");
 			// Unlike setting CurrentLayout, this applies the settings only. currentLayout stays
 			// the same and no layout events are raised.
-			layout = layout.CloneAndBindTo();
+			layout = layout.GetResolvedLayout();
 			JanusLayoutReader layoutInfo = JanusLayoutReader.FromLayout(layout);
 			PropertyValue info = layoutInfo["Root"];
 			if (info != null)
@@ -664,7 +662,7 @@ namespace Janus.Windows.ExplorerBar
 			if (this.ShouldSerializeBackgroundFormatStyle())
 				layoutWriter.AddValue("BackgroundFormatStyle", backgroundFormatStyle);
 
-			if (VisualStyleAreas.ShouldSerialize())
+			if (VisualStyleAreas.IsStyled())
 				layoutWriter.AddValue("VisualStyleAreas", visualStyleAreas);
 			if (VisualStyle != VisualStyle.Standard)
 				layoutWriter.AddValue("VisualStyle", visualStyle);

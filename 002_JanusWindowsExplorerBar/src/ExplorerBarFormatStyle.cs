@@ -902,7 +902,7 @@ namespace Janus.Windows.ExplorerBar
             // copies made from another style.
             if (ExplorerBar != null && notifyOwner)
             {
-                ExplorerBar.OnFormatStyleChanged();
+                ExplorerBar.RefreshLayout();
             }
         }
         private void InvalidateOwner()
@@ -917,6 +917,31 @@ namespace Janus.Windows.ExplorerBar
         /// Disposes every cached GDI object, including a Font that may have been assigned from
         /// outside. The caller must not use that Font afterwards.
         /// </summary>
+        /// <summary>
+        /// The visual style whose defaults ApplyVisualStyle set last.
+        /// </summary>
+        internal VisualStyle AppliedVisualStyle
+        {
+            get { return this.visualStyle; }
+        }
+
+        /// <summary>
+        /// Set by a container control once it has painted with this style.
+        /// </summary>
+        internal bool AlreadyConfigured;
+
+        /// <summary>
+        /// Disposes the cached background brush only, leaving the font and the other resources.
+        /// </summary>
+        internal void ReleaseBackgroundBrush()
+        {
+            if (backgroundBrush != null)
+            {
+                backgroundBrush.Dispose();
+                backgroundBrush = null;
+            }
+        }
+
         internal void DisposeResources()
         {
             if (backgroundBrush != null)
@@ -1196,13 +1221,13 @@ namespace Janus.Windows.ExplorerBar
                 // The brush is built once and kept. Later changes to ForeColor or alpha do not
                 // reach it until DisposeResources clears it.
                 if (foreColorBrush == null)
-                    foreColorBrush = DrawingHelper.CreateBrush(ForeColor, alpha, foreColorAlphaMode);
+                    foreColorBrush = JNSL.GetBrush(ForeColor, alpha, foreColorAlphaMode);
                 return foreColorBrush;
             }
         }
         internal Brush CreateForeColorBrush()
         {
-            return DrawingHelper.CreateBrush(ForeColor, alpha, foreColorAlphaMode);
+            return JNSL.GetBrush(ForeColor, alpha, foreColorAlphaMode);
         }
         
         /// <summary>
@@ -1381,17 +1406,17 @@ namespace Janus.Windows.ExplorerBar
                     case PredefinedStyle.GroupBackground:
                         this.DefaultForeColor = System.Drawing.Color.Blue;
                         defaultBackgroundGradientMode = BackgroundGradientMode.Vertical;
-                        this.DefaultBackColor = DrawingHelper.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.15f);
-                        this.DefaultBackColorGradient = DrawingHelper.BlendColors(System.Drawing.SystemColors.Control, SystemColors.Window, 0.2f);
+                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.15f);
+                        this.DefaultBackColorGradient = JNSL.GetColor(System.Drawing.SystemColors.Control, SystemColors.Window, 0.2f);
                         break;
                     case PredefinedStyle.Group:
                         defaultBackgroundGradientMode = BackgroundGradientMode.Horizontal;
-                        this.DefaultBackColor = DrawingHelper.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.42f);
-                        this.DefaultBackColorGradient = DrawingHelper.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.7f);
+                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.42f);
+                        this.DefaultBackColorGradient = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.7f);
                         break;
                     case PredefinedStyle.ControlBackground:
                         defaultBackgroundGradientMode = BackgroundGradientMode.Vertical;
-                        this.DefaultBackColor = DrawingHelper.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.5f);
+                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.5f);
                         this.DefaultBackColorGradient = System.Drawing.SystemColors.Control;
                         break;
                     case PredefinedStyle.SpecialGroup:
@@ -1401,13 +1426,13 @@ namespace Janus.Windows.ExplorerBar
                         defaultForeColor = Color.White;
                         break;
                     case PredefinedStyle.Selected:
-                        defaultBackColor = DrawingHelper.BlendColors(SystemColors.Highlight, SystemColors.Window, 0.5f);
+                        defaultBackColor = JNSL.GetColor(SystemColors.Highlight, SystemColors.Window, 0.5f);
                         defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
                         defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
                         break;
                     case PredefinedStyle.Hot: 
-                        Color col = DrawingHelper.BlendColors(SystemColors.Control, SystemColors.Highlight, 0.1f);
-                        Color col2 = DrawingHelper.BlendColors(col, SystemColors.Window, .33f);
+                        Color col = JNSL.GetColor(SystemColors.Control, SystemColors.Highlight, 0.1f);
+                        Color col2 = JNSL.GetColor(col, SystemColors.Window, .33f);
                         // Average brightness of col2 on a 0 to 1 scale. Example: R=G=B=230 gives
                         // 230/255 ≈ 0.90, which is at least 0.85, so the darkening branch runs.
                         float colLight = (col2.R + col2.G + col2.B) / 3f / 255;
@@ -1417,7 +1442,7 @@ namespace Janus.Windows.ExplorerBar
                             // black using weight 1 - diff before it is mixed with Window. At a
                             // brightness of 0.90, diff is 0.45, so the weight is 0.55.
                             float diff = colLight - .45f;
-                            this.DefaultBackColor = DrawingHelper.BlendColors(DrawingHelper.BlendColors(col, Color.Black, 1 - diff), SystemColors.Window, 0.33f);
+                            this.DefaultBackColor = JNSL.GetColor(JNSL.GetColor(col, Color.Black, 1 - diff), SystemColors.Window, 0.33f);
                         }
                         else
                             this.DefaultBackColor = col2;
@@ -1468,7 +1493,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return JanusAppearance.Office2000;
+                return JanusAppearance.Empty;
             }
             set
             {
@@ -1558,7 +1583,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return JanusBackgroundImageDrawMode.Normal;
+                return JanusBackgroundImageDrawMode.None;
             }
             set
             {
@@ -1581,7 +1606,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return JanusImageHorizontalAlignment.Left;
+                return JanusImageHorizontalAlignment.Near;
             }
             set
             {
@@ -1592,7 +1617,7 @@ namespace Janus.Windows.ExplorerBar
         {
             get
             {
-                return JanusImageVerticalAlignment.Top;
+                return JanusImageVerticalAlignment.Near;
             }
             set
             {
@@ -1649,19 +1674,11 @@ namespace Janus.Windows.ExplorerBar
         }
 
         /// <summary>
-        /// Only these features are reported as supported. The image and alignment members of this
-        /// interface return fixed values and ignore any value set on them.
+        /// None of the features the shared list names is reported as supported. The image and
+        /// alignment members of this interface return fixed values and ignore any value set on them.
         /// </summary>
         bool IJanusFormatStyle.Supports(FormatStyleSupportedFeature feature)
         {
-            switch (feature)
-            {
-                case FormatStyleSupportedFeature.AlphaMode:
-                case FormatStyleSupportedFeature.BackColorGradient:
-                case FormatStyleSupportedFeature.BackGround:
-                case FormatStyleSupportedFeature.ImageAndTextAlignment:
-                    return true;
-            }
             return false;
         }
 

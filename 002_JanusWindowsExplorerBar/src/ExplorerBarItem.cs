@@ -970,7 +970,7 @@ namespace Janus.Windows.ExplorerBar
                 if (container != value)
                 {
                     container = value;
-                    if (ExplorerBar != null) ExplorerBar.OnContainerChanged(this);
+                    if (ExplorerBar != null) ExplorerBar.AddContainer(this);
                 }
             }
         }

@@ -98,7 +98,7 @@ namespace Janus.Windows.ExplorerBar
             if (this.parentCollection != null) {
                 // The owning control is reached through the collection that contains this layout.
                 // A layout that is not in a collection has none.
-                return this.parentCollection.ss();
+                return this.parentCollection.GetExplorerBar();
             }
             return null;
         }
@@ -110,7 +110,7 @@ namespace Janus.Windows.ExplorerBar
             get
             {
                 if (this.parentCollection != null) {
-                    return this.parentCollection.a();
+                    return this.parentCollection.ParentLayout;
                 }
                 return null;
             }
@@ -209,11 +209,11 @@ namespace Janus.Windows.ExplorerBar
                 // layout even if it was a different layout.
                 if (this.parentCollection != null) {
                     if (value == true) {
-                        this.parentCollection.ss().CurrentLayout = this;
+                        this.parentCollection.GetExplorerBar().CurrentLayout = this;
                         return;
                     }
                     else {
-                        this.parentCollection.ss().CurrentLayout = null;
+                        this.parentCollection.GetExplorerBar().CurrentLayout = null;
                         return;
                     }
                 }

@@ -81,7 +81,7 @@ namespace Janus.Windows.ExplorerBar
             // one wins.
             foreach ( ExplorerBarLayout lay in this )
             {
-                if ( lay.IsCurrent )
+                if ( lay.isCurrentLayout )
                 {
                     // ParentExplorerBar is null for a collection owned by a layout, so this line
                     // assumes a layout marked IsCurrent appears only in the bar's own collection.
@@ -231,7 +231,7 @@ namespace Janus.Windows.ExplorerBar
             // each one's own subtree.
             foreach ( ExplorerBarLayout layout in this )
             {
-                ExplorerBarLayout normalLayout = layout.GetNormalLayout();
+                ExplorerBarLayout normalLayout = layout.FindCurrentLayout();
                 if ( normalLayout != null )
                 {
                     return normalLayout;
@@ -248,7 +248,7 @@ namespace Janus.Windows.ExplorerBar
         protected override void OnInsertComplete(int index, object value)
         {
             ((ExplorerBarLayout) value).ParentCollection = this;
-            ((ExplorerBarLayout)value).UpdateVisualStyles();
+            ((ExplorerBarLayout)value).EnsureIncrementalLayout();
         }
 
         /// <summary>

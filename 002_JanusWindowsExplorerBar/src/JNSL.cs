@@ -108,7 +108,7 @@ namespace Janus.Windows.ExplorerBar
         public static Brush GetBrush(Color color, int alpha, AlphaMode alphaMode)
 		{
 			// Default is treated as Opaque, ignoring the alpha argument.
-			if (alphaMode == AlphaMode.Default)
+			if (alphaMode == AlphaMode.Empty)
                 alphaMode = AlphaMode.Opaque;
             switch (alphaMode)
             {
@@ -329,7 +329,7 @@ namespace Janus.Windows.ExplorerBar
             if (borderStyle == BorderStyle.Flat)
             {
                 // The pens belong to visualStyle and are not disposed here.
-                rectangle = DrawBorder(graphics, visualStyle.BorderPen, rectangle);
+                rectangle = DrawBorder(graphics, visualStyle.GetScrollBarFramePen(), rectangle);
                 return rectangle;
             }
 
@@ -340,11 +340,11 @@ namespace Janus.Windows.ExplorerBar
             {
                 case BorderStyle.RaisedLight3D:
                 case BorderStyle.Raised:
-                    pen = visualStyle.LightPen;
+                    pen = visualStyle.GetScrollBarControlLightLightPen();
                     break;
                 case BorderStyle.SunkenLight3D:
                 case BorderStyle.Sunken:
-                    pen = visualStyle.DarkPen;
+                    pen = visualStyle.GetScrollBarControlDarkPen();
                     break;
             }
 
@@ -364,14 +364,14 @@ namespace Janus.Windows.ExplorerBar
                 // Unlike the colour-based overload, Raised and RaisedLight3D use different pens
                 // for the bottom-right edge.
                 case BorderStyle.Raised:
-                    pen = visualStyle.DarkDarkPen;
+                    pen = visualStyle.GetScrollBarControlDarkDarkPen();
                     break;
                 case BorderStyle.RaisedLight3D:
-                    pen = visualStyle.DarkPen;
+                    pen = visualStyle.GetScrollBarControlDarkPen();
                     break;
                 case BorderStyle.SunkenLight3D:
                 case BorderStyle.Sunken:
-                    pen = visualStyle.LightPen;
+                    pen = visualStyle.GetScrollBarControlLightLightPen();
                     break;
 
             }
@@ -399,10 +399,10 @@ namespace Janus.Windows.ExplorerBar
                 switch (borderStyle)
                 {
                     case BorderStyle.Raised:
-                        pen = visualStyle.ContentPen;
+                        pen = visualStyle.GetScrollBarControlLightPen();
                         break;
                     case BorderStyle.Sunken:
-                        pen = visualStyle.DarkDarkPen;
+                        pen = visualStyle.GetScrollBarControlDarkDarkPen();
                         break;
 
                 }
@@ -420,10 +420,10 @@ namespace Janus.Windows.ExplorerBar
                 switch (borderStyle)
                 {
                     case BorderStyle.Raised:
-                        pen = visualStyle.DarkPen;
+                        pen = visualStyle.GetScrollBarControlDarkPen();
                         break;
                     case BorderStyle.Sunken:
-                        pen = visualStyle.ContentPen;
+                        pen = visualStyle.GetScrollBarControlLightPen();
                         break;
 
                 }
@@ -473,7 +473,7 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         public static void DrawFormatStyle(Graphics graphics, Rectangle rectangle, bool drawBorder, ExplorerBarFormatStyle formatStyle, bool groupDisabled)
         {
-            Brush backBrush = formatStyle.GetBrush(rectangle);
+            Brush backBrush = formatStyle.GetBackgroundBrush(rectangle);
 
             if (drawBorder)
             {
@@ -483,7 +483,7 @@ namespace Janus.Windows.ExplorerBar
                     rectangle = DrawBorder(graphics, formatStyle.BackColor, formatStyle.BackColor, rectangle, BorderStyle.RaisedLight3D);
             }
 
-            if (backBrush != null && formatStyle.IsDrawn())
+            if (backBrush != null && !formatStyle.BackColor.IsEmpty)
                 graphics.FillRectangle(backBrush, rectangle);
         }
 
