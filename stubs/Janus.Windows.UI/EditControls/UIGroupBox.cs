@@ -1,13 +1,14 @@
 // Stands in for the Janus edit controls' UIGroupBox: a GroupBox; with FrameStyle None or NoFrame
 // it draws neither frame nor caption and its controls may use the whole of it, as on a panel.
 // Background and visual styles are plain settings.
+using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using Janus.Windows.UI.Dock;
 
 namespace Janus.Windows.EditControls
 {
-    public class UIGroupBox : GroupBox
+    public class UIGroupBox : GroupBox, ISupportInitialize
     {
         private FrameStyle frameStyle;
 
@@ -31,6 +32,14 @@ namespace Janus.Windows.EditControls
         public override Rectangle DisplayRectangle
         {
             get { return Framed ? base.DisplayRectangle : ClientRectangle; }
+        }
+
+        public void BeginInit()
+        {
+        }
+
+        public void EndInit()
+        {
         }
 
         protected override void OnPaint(PaintEventArgs e)
