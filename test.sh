@@ -9,12 +9,15 @@ export MONO_IOMAP=all
 dotnet build TalneVio.slnx -nologo -clp:ErrorsOnly -v:q || { echo "0 passed, 1 failed"; exit 1; }
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
-mapfile -t dlls < <(ls */tests/bin/Debug/net48/*.Tests.dll stubs/*/tests/bin/Debug/net48/*.Tests.dll 2>/dev/null)
+# the test projects that the solution holds
+mapfile -t dlls < <(grep -o 'Path="[^"]*/tests/[^"/]*\.Tests\.[a-z]*proj"' TalneVio.slnx |
+  sed -E 's|Path="(.*)/([^/]*)\.[a-z]*proj"|\1/bin/Debug/net48/\2.dll|')
 mkdir -p .testrun
 pids=()
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
-  export DISPLAY=:99
+  exec 3< <(Xvfb -displayfd 1 -screen 0 1280x1024x24 2>/dev/null) ; pids+=($!)
+  read -r -t 10 display <&3
+  export DISPLAY=":$display"
 fi
 [ -f stubs/setup-test-services.sh ] && source stubs/setup-test-services.sh
 trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done' EXIT
