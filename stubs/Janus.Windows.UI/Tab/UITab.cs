@@ -1,7 +1,8 @@
 // Stands in for the Janus tab control (namespace Janus.Windows.UI.Tab): UITab on a TabControl,
 // UITabPage on a TabPage, their page collection and TabEventArgs. TabPages holds every page;
 // a page whose TabVisible is False stays in it but shows no tab. Selecting a page raises
-// SelectedTabChanged. ShowTabs False hides the tab strip and lets the pages fill the control.
+// SelectedTabChanged; a disabled page cannot be selected. ShowTabs False hides the tab strip and
+// lets the pages fill the control.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -111,6 +112,13 @@ namespace Janus.Windows.UI.Tab
             if (SelectedTab == null || SelectedTab == raisedFor) return;
             raisedFor = SelectedTab;
             SelectedTabChanged?.Invoke(this, new TabEventArgs(SelectedTab));
+        }
+
+        // A disabled page cannot be selected.
+        protected override void OnSelecting(TabControlCancelEventArgs e)
+        {
+            if (e.TabPage != null && !e.TabPage.Enabled) e.Cancel = true;
+            base.OnSelecting(e);
         }
 
         // The selected page shows, also where the designer hid it.
