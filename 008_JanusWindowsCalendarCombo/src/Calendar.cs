@@ -18,9 +18,9 @@ namespace Janus.Windows.CalendarCombo
 		#region Private members
         System.ComponentModel.IContainer components;
 		internal Timer timer1;
-        internal JNSL dropDownControl;
+        internal MonthSelector dropDownControl;
 		// Matrix para guardar todas las header shapes
-		JNSH[,] headersShape;
+		MonthLayout[,] headersShape;
 		// CalendarCombo que es el dueño del calendar
 		internal CalendarCombo owner;
 		// font del header
@@ -33,9 +33,9 @@ namespace Janus.Windows.CalendarCombo
 		ButtonAppearance headerAppearance;
 		VisualStyle visualStyle;
         // Almacena el shape debajo del raton
-		JNSH mouseOverShape;
+		MonthLayout mouseOverShape;
         // Almacena los botones que estan siendo presionados
-		JNSH pressedButton;
+		MonthLayout pressedButton;
 		// Brocha para rellenar el fondo
 		Brush transparentBrush;
 		// Brocha estandar que usan las FormatStyle objects
@@ -58,7 +58,7 @@ namespace Janus.Windows.CalendarCombo
 		BorderStyle dropDownBorderStyle;
         int columns;
         int rows;
-		JNSH ownerShape;
+		MonthLayout ownerShape;
 		string[] daysOfTheWeek;
 		CalendarDayOfWeek firstDayOfWeek;
 		DayOfWeekAbbreviation dayOfWeekAbbreviation;
@@ -94,10 +94,10 @@ namespace Janus.Windows.CalendarCombo
 
 		Rectangle ptmp;
 
-		JNSN upScrollbarShape;
-		JNSN downScrollbarShape;
-		JNSN mouseOverScrollbarShape;
-		JNSN underMouseScrollbarShape;
+		FooterButton upScrollbarShape;
+		FooterButton downScrollbarShape;
+		FooterButton mouseOverScrollbarShape;
+		FooterButton underMouseScrollbarShape;
 		// Indica si el control se muestra como un drop-down control
 		internal bool droppedDownControl;
 		string dayLeftMonth;
@@ -157,7 +157,7 @@ namespace Janus.Windows.CalendarCombo
             timer1.Interval = 200;
         }
 
-        private JNSL CreateDefaultDropDownControl()
+        private MonthSelector CreateDefaultDropDownControl()
         {
             // The unmanaged-code permission is asserted only while the drop-down is created and is
             // reverted in finally, even when creation throws.
@@ -173,7 +173,7 @@ namespace Janus.Windows.CalendarCombo
             }
         }
 
-        private JNSL CreateDropDownControlCore()
+        private MonthSelector CreateDropDownControlCore()
         {
             return new JNSS();
         }
@@ -317,7 +317,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 if (this.upScrollbarShape.bounds.Contains(e.X, e.Y))
                     this.OnUpScrollbarActionClick();
-                else JNSM.TakeFocus(this, true);
+                else PaintHelper.SetCapture(this, true);
 
                 this.SetUnderMouseScrollbarShape(null);
                 return;
@@ -338,7 +338,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 // A release on any day part closes the drop-down and keeps the date. HitTestPart
                 // returns null off the grid, so releases elsewhere leave the control open.
-                JNSK hit = this.HitTestPart(e.X, e.Y, false);
+                CalendarDay hit = this.HitTestPart(e.X, e.Y, false);
 
 				if(hit!=null)
 					this.UnDrop(false);
@@ -421,7 +421,7 @@ namespace Janus.Windows.CalendarCombo
             if (e.Button == MouseButtons.None)
                 this.SetMouseOverScrollbarShape(this.HitTestGlobalButton(e.X, e.Y));
 
-            JNSH mouseOverShape;
+            MonthLayout mouseOverShape;
 
             try
             {
@@ -462,7 +462,7 @@ namespace Janus.Windows.CalendarCombo
                 {
                     if (!ClientRectangle.Contains(e.X, e.Y) )
                     {
-						JNSM.TakeFocus(this, false);
+						PaintHelper.SetCapture(this, false);
                         this.UnDrop(true);
                         return;
                     }
@@ -488,7 +488,7 @@ namespace Janus.Windows.CalendarCombo
                     }
                 }
                 Rectangle shapeBounds;
-				JNSH clickedShape = this.HitTest(e.X,e.Y,true);
+				MonthLayout clickedShape = this.HitTest(e.X,e.Y,true);
                 
 				if(clickedShape!=null)
 				{
@@ -538,7 +538,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				else
 				{
-					JNSK clickedShapePart = this.HitTestPart(e.X,e.Y,true);
+					CalendarDay clickedShapePart = this.HitTestPart(e.X,e.Y,true);
 				
 					if((clickedShapePart!=null)&&(clickedShapePart.GetAvailable()))
 					{
@@ -557,7 +557,7 @@ namespace Janus.Windows.CalendarCombo
         }
 
 
-		private JNSN HitTestGlobalButton (int x, int y)
+		private FooterButton HitTestGlobalButton (int x, int y)
 		{
 			if (upScrollbarShape.Contains (x, y))
 				return upScrollbarShape;
@@ -567,7 +567,7 @@ namespace Janus.Windows.CalendarCombo
 			return null;
 		}
 
-		internal JNSK HitTestPart(int x, int y, bool strict)
+		internal CalendarDay HitTestPart(int x, int y, bool strict)
 		{
 			int shapeRow;
 			int shapeColumn;
@@ -583,7 +583,7 @@ namespace Janus.Windows.CalendarCombo
 				if(shapeRow>rows-1||shapeColumn>columns-1)
 					return null;
 
-				JNSH shape = this.headersShape [shapeRow, shapeColumn];
+				MonthLayout shape = this.headersShape [shapeRow, shapeColumn];
 				return shape.HitTest (x, y, strict);
 			}
 			catch(Exception)
@@ -622,21 +622,21 @@ namespace Janus.Windows.CalendarCombo
 				if (VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 				{
 					Pen pen = new Pen(this.dropDownVisualStyle.HeadBackColor);
-					buttonContainerRect = JNSM.BorderRectNET (g, pen, buttonContainerRect);
+					buttonContainerRect = PaintHelper.DrawFlatBorder(g, pen, buttonContainerRect);
 					pen.Dispose ();
 					pen = null;
 				}
 				else
 				{
-					buttonContainerRect = JNSM.BorderRectNET(g, this.dropDownVisualStyle.BorderPen(), buttonContainerRect);	
-					JNSM.BorderRectNET(g,SystemPens.ControlLightLight,buttonContainerRect);
+					buttonContainerRect = PaintHelper.DrawFlatBorder(g, this.dropDownVisualStyle.BorderPen(), buttonContainerRect);	
+					PaintHelper.DrawFlatBorder(g,SystemPens.ControlLightLight,buttonContainerRect);
 				}
 			}
 			else
 			{
 			    ControlStyle CS = new ControlStyle (null);
 			    CS.ControlColor = this.BackColor;
-			    JNSM.PaintControlBack (g, CS, ClientRectangle, this.ResolveDropDownBorderStyle ());
+			    PaintHelper.DrawBorder(g, CS, ClientRectangle, this.ResolveDropDownBorderStyle ());
 			    CS.Dispose ();
 			    CS = null;
 			}
@@ -694,7 +694,7 @@ namespace Janus.Windows.CalendarCombo
 			TrailingFormatStyle.PopulateVisualStylesProperties(VisualStyle);
 		}
 
-        void SetMouseOverShape(JNSH newShape)
+        void SetMouseOverShape(MonthLayout newShape)
         {
             // Hover highlighting is tracked only when the header is shown or when headers use the
             // pop-up look.
@@ -715,7 +715,7 @@ namespace Janus.Windows.CalendarCombo
             }
         }
 
-        void SetPressedButton(JNSH newShape)
+        void SetPressedButton(MonthLayout newShape)
         {
             if (this.showHeader)
             {
@@ -758,7 +758,7 @@ namespace Janus.Windows.CalendarCombo
 
 				// ShowHeader is set from the style on every paint. Its setter runs a full relayout
 				// only when the value actually changes.
-				if(this.showArrowButton && JNSP.IsVisualStyle(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+				if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 				{
 					this.ShowHeader = true;
 				}
@@ -783,7 +783,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 
 				Rectangle fill;
-				JNSH shape;
+				MonthLayout shape;
 				Rectangle columnsRect;
 				
 				for(int i=0;i<rows;i++)
@@ -887,7 +887,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 
 				if(this.upScrollbarShape.bounds!=Rectangle.Empty)
-					if(this.showArrowButton && JNSP.IsVisualStyle(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+					if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
@@ -907,7 +907,7 @@ namespace Janus.Windows.CalendarCombo
 															RightToLeft == RightToLeft.Yes);
 
 				if(this.downScrollbarShape.bounds!=Rectangle.Empty)
-					if(this.showArrowButton && JNSP.IsVisualStyle(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+					if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
@@ -939,7 +939,7 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 		
-		private Brush RenderDayShapeBackgroundBrush(JNSH shape, Rectangle rectangle, CalendarBackgroundStyle bSAux)
+		private Brush RenderDayShapeBackgroundBrush(MonthLayout shape, Rectangle rectangle, CalendarBackgroundStyle bSAux)
 		{
 			rectangle.Inflate (1, 0);
 			return bSAux.BackgroundBrush (rectangle, 255);
@@ -960,13 +960,13 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 
-        JNSH HitTest(int x, int y, bool includeLabelSpace)
+        MonthLayout HitTest(int x, int y, bool includeLabelSpace)
         {
             for (int row = 0; row < rows; row++)
             {
                 for (int column = 0; column < columns; column++)
                 {
-                    JNSH shape = this.headersShape[row, column];
+                    MonthLayout shape = this.headersShape[row, column];
                     Rectangle bounds;
                     bounds = shape.GetShapeBounds();
 
@@ -980,7 +980,7 @@ namespace Janus.Windows.CalendarCombo
 			return null;
         }
 
-        JNSH HitTest(int x, int y)
+        MonthLayout HitTest(int x, int y)
         {
             try
             {
@@ -988,7 +988,7 @@ namespace Janus.Windows.CalendarCombo
                 {
                     for(int j=0;j<columns;j++)
 				    {
-						JNSH shape=this.headersShape [i, j];
+						MonthLayout shape=this.headersShape [i, j];
                         Rectangle shapeBounds;
                         shapeBounds = shape.GetLabelBounds();
                         if(shapeBounds.Contains(x,y))
@@ -1030,7 +1030,7 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 
-        Brush RenderDayShape(JNSK day, CalendarFormatStyle globalMonthFS, CalendarFormatStyle selectedMonthFS,
+        Brush RenderDayShape(CalendarDay day, CalendarFormatStyle globalMonthFS, CalendarFormatStyle selectedMonthFS,
 			CalendarFormatStyle trailingMonthFS, bool selected)
 		{
 			if (selected)
@@ -1045,7 +1045,7 @@ namespace Janus.Windows.CalendarCombo
 			return globalMonthFS.BackgroundBrush (day.GetDeactivated());
 		}
 
-		private Font RenderDayShapeFont(JNSK day, CalendarFormatStyle globalMonthFS,
+		private Font RenderDayShapeFont(CalendarDay day, CalendarFormatStyle globalMonthFS,
 			CalendarFormatStyle selectedMonthFS, CalendarFormatStyle trailingMonthFS, bool selected)
 		{
 			Font rFont=null;
@@ -1066,7 +1066,7 @@ namespace Janus.Windows.CalendarCombo
 			return rFont;
 		}
 
-        private Brush RenderDayForeBrush (JNSK day, CalendarFormatStyle globalMonthFS,
+        private Brush RenderDayForeBrush (CalendarDay day, CalendarFormatStyle globalMonthFS,
 			CalendarFormatStyle selectedMonthFS, CalendarFormatStyle trailingMonthFS, bool selected)
         {
             // Days outside the date limits are always drawn grey, whatever their style.
@@ -1092,13 +1092,13 @@ namespace Janus.Windows.CalendarCombo
             return rBrush;
         }
 
-		private void RenderDayShapeParent(Graphics graphics, JNSH ownerShape)
+		private void RenderDayShapeParent(Graphics graphics, MonthLayout ownerShape)
 		{
 			Rectangle rectangle;
             int row;
             int column;
 
-			JNSK day;
+			CalendarDay day;
 			System.DayOfWeek iterator = GetStartDayOfWeek (this.FirstDayOfWeek);
 			StringFormat format = new StringFormat();
 
@@ -1410,7 +1410,7 @@ namespace Janus.Windows.CalendarCombo
         private void RenderHeaderButton (
             Graphics g,
             Rectangle r,
-            JNSH day,
+            MonthLayout day,
             CalendarFormatStyle monthFS)
         {
             ControlStyle CS = new ControlStyle(null);
@@ -1424,7 +1424,7 @@ namespace Janus.Windows.CalendarCombo
 
         void RenderHeaderButtonText (
             Graphics g,
-            JNSH day,
+            MonthLayout day,
             Rectangle rectangle,
             CalendarFormatStyle monthFS)
         {
@@ -1504,7 +1504,7 @@ namespace Janus.Windows.CalendarCombo
                     return;
                 }
 
-                this.ownerShape = new JNSH();
+                this.ownerShape = new MonthLayout();
 
                 graphics = CreateGraphics ();
                 graphics.PageUnit = GraphicsUnit.Pixel;
@@ -1826,7 +1826,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 for (int currentColumn = 0; currentColumn < columns; currentColumn++)
                 {
-                    JNSH shape = (headersShape [currentRow, currentColumn]);
+                    MonthLayout shape = (headersShape [currentRow, currentColumn]);
                     shape.SetMonth (iterator.Month);
 
                     shape.SetYear (iterator.Year);
@@ -1953,9 +1953,9 @@ namespace Janus.Windows.CalendarCombo
                 for (row = 0; row < this.boldedDates.Length; row++)
                 {
                     DateTime tmpDate = this.boldedDates[row];
-                    JNSK day;
+                    CalendarDay day;
 
-                    JNSH shape = this.HitTest(tmpDate);
+                    MonthLayout shape = this.HitTest(tmpDate);
 					if(shape!=null)
 					{
 						day = shape.HitTest(tmpDate);
@@ -1977,7 +1977,7 @@ namespace Janus.Windows.CalendarCombo
 					{
 						for(int tmpIterator=0;tmpIterator<=headersShape.GetUpperBound(1);tmpIterator++)
 						{
-							JNSH shape=headersShape [column,tmpIterator];
+							MonthLayout shape=headersShape [column,tmpIterator];
 
 							// An annual date of 29 February is skipped in non-leap years, because
 							// new DateTime would throw for that day.
@@ -1992,7 +1992,7 @@ namespace Janus.Windows.CalendarCombo
 							{
 								if(date<shape.GetDateBounds().upperDate)
 								{
-									JNSK day=shape.HitTest(date);
+									CalendarDay day=shape.HitTest(date);
 
 									if(day!=null)
 									{
@@ -2013,7 +2013,7 @@ namespace Janus.Windows.CalendarCombo
 		#endregion
 		#region Days and dates
 
-        JNSH HitTest(DateTime tmpDate)
+        MonthLayout HitTest(DateTime tmpDate)
         {
 			if(tmpDate==DateTime.MinValue)
 				return null;
@@ -2027,7 +2027,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 for (int column = 0; column < this.columns; column++)
                 {
-                    JNSH shape = headersShape [row, column];
+                    MonthLayout shape = headersShape [row, column];
                     if (tmpDate >= shape.GetDateBounds().lowerDate &&
                         tmpDate <= shape.GetDateBounds().upperDate)
                     {
@@ -2094,7 +2094,7 @@ namespace Janus.Windows.CalendarCombo
         /// <include file='doc/Calendar.xml' path='doc/members/member[@name="P:Janus.Windows.CalendarCombo.Calendar.GetDateAt(System.Int32,System.Int32)"]/*' />
 		public DateTime GetDateAt(int x, int y)
         {
-            JNSK day = this.HitTestPart(x, y, true);
+            CalendarDay day = this.HitTestPart(x, y, true);
 			if (day != null)
             {
 				return day.GetDay().Date;
@@ -2116,7 +2116,7 @@ namespace Janus.Windows.CalendarCombo
             return GetDateAt(mousePosition.X, mousePosition.Y);
         }
 			
-        JNSK FindDay(DateTime tmpDate)
+        CalendarDay FindDay(DateTime tmpDate)
 		{
 			if(tmpDate==DateTime.MinValue)
 				return null;
@@ -2124,7 +2124,7 @@ namespace Janus.Windows.CalendarCombo
 			if(tmpDate<availableBounds.lowerDate || tmpDate>availableBounds.upperDate)
 				return null;
 
-            JNSH shape = this.HitTest(tmpDate);
+            MonthLayout shape = this.HitTest(tmpDate);
             if(shape!=null)
             {
                 return shape.HitTest(tmpDate);
@@ -2134,7 +2134,7 @@ namespace Janus.Windows.CalendarCombo
 
         void PaintDay(DateTime tmpDate)
 		{
-			JNSK shape = this.FindDay(tmpDate);
+			CalendarDay shape = this.FindDay(tmpDate);
 
 			if(shape!=null)
 			{
@@ -2628,7 +2628,7 @@ namespace Janus.Windows.CalendarCombo
                 return;
             }
 			
-            JNSM.TakeFocus(this, false);
+            PaintHelper.SetCapture(this, false);
             // dropOwner is notified and then released, so a later UnDrop call cannot notify it
             // twice.
             this.droppedDownControl = false;
@@ -2702,12 +2702,12 @@ namespace Janus.Windows.CalendarCombo
 			return true;
 		}
 
-		private JNSN MouseOverScrollbarShape
+		private FooterButton MouseOverScrollbarShape
 		{
 			get { return this.mouseOverScrollbarShape; }
 		}
 
-        private void SetMouseOverScrollbarShape(JNSN newShape)
+        private void SetMouseOverScrollbarShape(FooterButton newShape)
         {
             if (this.mouseOverScrollbarShape != newShape)
             {
@@ -2720,12 +2720,12 @@ namespace Janus.Windows.CalendarCombo
             }
         }
 
-		private JNSN UnderMouseScrollbarShape
+		private FooterButton UnderMouseScrollbarShape
 		{
 			get { return this.underMouseScrollbarShape; }
 		}
 
-        private void SetUnderMouseScrollbarShape(JNSN newShape)
+        private void SetUnderMouseScrollbarShape(FooterButton newShape)
         {
             if (this.underMouseScrollbarShape != newShape)
             {
@@ -2775,7 +2775,7 @@ namespace Janus.Windows.CalendarCombo
             timer1.Interval = 200;
             timer1.Enabled = false;
 			if(droppedDownControl)
-					JNSM.TakeFocus(this, true);
+					PaintHelper.SetCapture(this, true);
         }
 
         /// <summary>
@@ -2789,7 +2789,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 CalendarCombo tmp = (CalendarCombo) this.dropOwner;
                 this.UnDrop(false);
-                tmp.CloseUp();
+                tmp.RaiseTodayButtonClick();
                 tmp = null;
             }
             else

@@ -22,7 +22,7 @@ namespace Janus.Windows.CalendarCombo
 	/// The 'Effective' properties represent the rendered value of a property after applying any base style properties.
 	/// </remarks>
 	[TypeConverter(typeof(ExpandableObjectConverter))]
-	public class CalendarBackgroundStyle
+	public partial class CalendarBackgroundStyle
 	{
 		internal ICalendarStyleOwner owner;
 		private Color backColor;

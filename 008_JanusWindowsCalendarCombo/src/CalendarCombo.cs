@@ -265,7 +265,7 @@ namespace Janus.Windows.CalendarCombo
 				boundValue=value;
 				// null, DBNull and anything comparing equal to NullValue all mean "no date". Parse
 				// failures for string or other values are rethrown as ArgumentException.
-				if(value==null || value==DBNull.Value || Helpers.CompareValues(value, nullValue, null, Application.CurrentCulture)==0)
+				if(value==null || value==DBNull.Value || PaintHelper.Compare(value, nullValue, null, Application.CurrentCulture)==0)
 				{
 					// Null value
 					IsNullDate=true;
@@ -420,7 +420,7 @@ namespace Janus.Windows.CalendarCombo
 				// A value equal to NullValue switches to the null state instead of storing it.
 				// ValueChanged is still raised when NullValue is itself a DateTime, because Value
 				// then reports that date.
-				if (Helpers.CompareValues(value,nullValue,null,Application.CurrentCulture)==0)
+				if (PaintHelper.Compare(value,nullValue,null,Application.CurrentCulture)==0)
 				{
 					IsNullDate=true;
 					if (nullValue is System.DateTime)
@@ -758,12 +758,12 @@ namespace Janus.Windows.CalendarCombo
 		}
 
 		
-		Office2003Renderer officeColors=null;
-		Office2003Renderer GetOfficeColors()
+		JNSP officeColors=null;
+		JNSP GetOfficeColors()
 		{
 			if(officeColors==null)
 			{
-				officeColors=new Office2003Renderer(Color.Empty);
+				officeColors=new JNSP(Color.Empty);
 			}
 			return officeColors;
 		}
@@ -775,7 +775,7 @@ namespace Janus.Windows.CalendarCombo
 				cPen=new Pen(ForeColor);
 			else
 				cPen=new Pen(SystemColors.GrayText);
-			Helpers.DrawArrow(grfx,rect.Width,rect,mode,cPen);
+			PaintHelper.DrawArrow(grfx,rect.Width,rect,mode,cPen);
 	
 			cPen.Dispose();cPen=null;
 		}
@@ -823,7 +823,7 @@ namespace Janus.Windows.CalendarCombo
 			Brush f;
 			// Theme availability is rechecked on every paint. A change invalidates again, so one
 			// extra repaint follows.
-			this.SetUseThemes(Office2003Renderer.IsThemingAvailable(this.VisualStyle==VisualStyle.Office2003));
+			this.SetUseThemes(JNSP.IsSoftBlueTheme(this.VisualStyle==VisualStyle.Office2003));
 			if (Enabled)
 			{
 				f=new SolidBrush(BackColor);
@@ -895,7 +895,7 @@ namespace Janus.Windows.CalendarCombo
                                         cColor=new Pen(GetOfficeColors().BorderColor);
                                     else 
                                         cColor=new Pen(SystemColors.ControlDark);
-                                    Helpers.DrawFrame(e.Graphics, cColor, ClientRectangle);
+                                    PaintHelper.DrawFlatBorder(e.Graphics, cColor, ClientRectangle);
                                     cColor.Dispose();cColor=null;
                                 }
                                 else
@@ -908,17 +908,17 @@ namespace Janus.Windows.CalendarCombo
 								{
 									if(hover || dropped)
 									{
-										Helpers.DrawFrame(e.Graphics,buttonsStyle.GetHotBorderPen(),ClientRectangle);
+										PaintHelper.DrawFlatBorder(e.Graphics,buttonsStyle.GetHotBorderPen(),ClientRectangle);
 									}
 									else
 									{
-										Helpers.DrawFrame(e.Graphics,GetFlatBorderPen(),ClientRectangle);
+										PaintHelper.DrawFlatBorder(e.Graphics,GetFlatBorderPen(),ClientRectangle);
 									}
 									painted=true;
 								}
 								if(!painted)
 								{
-									Helpers.DrawBorder(e.Graphics,controlStyle,ClientRectangle,GetEffectiveBorderStyle());
+									PaintHelper.DrawBorder(e.Graphics,controlStyle,ClientRectangle,GetEffectiveBorderStyle());
 								}
 							}
 						}
@@ -1061,7 +1061,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				// Disabled
 				cColor=new SolidBrush(SystemColors.Window);
-				jColor=Helpers.BlendColors(Color.Black,SystemColors.Control,.14f);
+				jColor=PaintHelper.BlendColors(Color.Black,SystemColors.Control,.14f);
 				cPen=new Pen(jColor);
 			}
 			else
@@ -1120,11 +1120,11 @@ namespace Janus.Windows.CalendarCombo
 			grfx.FillRectangle(cColor,cRect);
 			cColor.Dispose();cColor=null;
 			// Square Border
-			Helpers.DrawFrame(grfx,cPen,cRect);cPen.Dispose();
+			PaintHelper.DrawFlatBorder(grfx,cPen,cRect);cPen.Dispose();
 			// Reset Color
 			if(Enabled && jColor.GetBrightness()>.4)
 			{
-				jColor=Helpers.BlendColors(jColor,Color.Black,.75f);
+				jColor=PaintHelper.BlendColors(jColor,Color.Black,.75f);
 			}
 			// Cheked Mark
 			if(isChecked)
@@ -1174,11 +1174,11 @@ namespace Janus.Windows.CalendarCombo
 			Rectangle cRect=new Rectangle(jPos.Left+(jPos.Width-11)/2+1,jPos.Top+(jPos.Height-11)/2,11,11);
 			if(this.Enabled)
 			{
-				cRect=Helpers.DrawFrame(grfx,GetFlatBorderPen(),cRect);
+				cRect=PaintHelper.DrawFlatBorder(grfx,GetFlatBorderPen(),cRect);
 			}
 			else
 			{
-				cRect=Helpers.DrawFrame(grfx,SystemPens.GrayText,cRect);
+				cRect=PaintHelper.DrawFlatBorder(grfx,SystemPens.GrayText,cRect);
 			}
 			if(this.Enabled)
 			{
@@ -1784,11 +1784,11 @@ namespace Janus.Windows.CalendarCombo
 			SetHotButton(null);
 			if(textBox!=null)
 			{
-				Helpers.FocusControl(this.textBox);
+				PaintHelper.SetFocus(this.textBox);
 			}
 			else
 			{
-				Helpers.FocusControl(this);
+				PaintHelper.SetFocus(this);
 			}
 			if(!ContainsFocus)
 			{
@@ -2163,7 +2163,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				// Guards TextBoxGotFocus from calling back into this method.
 				focusingTextBox=true;
-				Helpers.FocusControl(textBox);
+				PaintHelper.SetFocus(textBox);
 				focusingTextBox=false;
 			}
 			Invalidate();
@@ -2733,7 +2733,7 @@ namespace Janus.Windows.CalendarCombo
 			c.Location=PointToScreen(c.Location);
 			// Seed the calendar with the current date, or with today marked as "null selected"
 			// when there is no date. The month shown follows the same rule below.
-			if(BindableValue!=DBNull.Value && Helpers.CompareValues(BindableValue,NullValue,null,Application.CurrentCulture)!=0)
+			if(BindableValue!=DBNull.Value && PaintHelper.Compare(BindableValue,NullValue,null,Application.CurrentCulture)!=0)
 			{
 				try
 				{
@@ -2768,7 +2768,7 @@ namespace Janus.Windows.CalendarCombo
 			DroppedDown=true;
 			OnDropDown(EventArgs.Empty);
 			calendar.Drop(c,this, dropDownColumns , dropDownRows);
-			Helpers.ActivateDropDown(calendar,focus);
+			PaintHelper.ActivateDropDown(calendar,focus);
 		}
 
 		internal void RaiseTodayButtonClick()
@@ -3403,7 +3403,7 @@ namespace Janus.Windows.CalendarCombo
 				{
 					System.Windows.Forms.TextBox jtm=textBox;
 					textBox = null;
-					Helpers.FocusControl(this);
+					PaintHelper.SetFocus(this);
 					jtm.Dispose();
 				}
 				else

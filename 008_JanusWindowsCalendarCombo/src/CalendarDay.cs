@@ -70,5 +70,56 @@ namespace Janus.Windows.CalendarCombo
 			get { return this.isTrailing; }
 			set { this.isTrailing = value; }
 		}
+	
+		// The members the Calendar calls on a day cell. A cell is shown when it carries a day
+		// the month draws (a trailing day shows only in the first and last month), and bolded
+		// when BoldedDates or AnnuallyBoldedDates name its date.
+		private bool isShown = true;
+		private bool isBolded;
+
+		internal System.DateTime GetDay()
+		{
+			return this.date;
+		}
+
+		internal bool GetDayShow()
+		{
+			return this.isShown;
+		}
+
+		internal void SetDayShow(bool shown)
+		{
+			this.isShown = shown;
+		}
+
+		internal bool GetDeactivated()
+		{
+			return this.isTrailing;
+		}
+
+		internal bool GetAvailable()
+		{
+			return this.isEnabled;
+		}
+
+		internal System.Drawing.Rectangle GetShapeBounds()
+		{
+			return this.bounds;
+		}
+
+		internal string GetText()
+		{
+			return this.text;
+		}
+
+		internal bool IsBolded()
+		{
+			return this.isBolded;
+		}
+
+		internal void SetIsBolded(bool bolded)
+		{
+			this.isBolded = bolded;
+		}
 	}
 }

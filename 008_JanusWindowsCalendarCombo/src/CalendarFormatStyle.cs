@@ -12,7 +12,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Contains predefined formatting information for different states of the calendar user interface.
 	/// </summary>
 	[TypeConverter("System.ComponentModel.ExpandableObjectConverter")]
-	public class CalendarFormatStyle
+	public partial class CalendarFormatStyle
 	{
 		#region Static Methods
 
@@ -943,7 +943,7 @@ namespace Janus.Windows.CalendarCombo
 					if (owner != null && owner is ControlStyle) 
 					{
 						ControlStyle cs = owner as ControlStyle;
-						if (cs.a() != VisualStyle.Office2003 && cs.b()) 
+						if (cs.VisualStyle != VisualStyle.Office2003 && cs.IsFlat) 
 						{
 							if (predefinedStyle == PredefinedStyle.Hot) 
 								return cs.HoverBlend;
@@ -1026,13 +1026,13 @@ namespace Janus.Windows.CalendarCombo
 				{
 					case (PredefinedStyle.Button):
 					case (PredefinedStyle.Header):
-						defaultBackColor = JNSM.a(SystemColors.Control, SystemColors.Window, 0.25f);
+						defaultBackColor = PaintHelper.BlendColors(SystemColors.Control, SystemColors.Window, 0.25f);
 						defaultBackColorGradient = SystemColors.Control;
 						defaultGradientMode = BackgroundGradientMode.Vertical;
 						break;
 					case (PredefinedStyle.Hot):
-						Color c1 = JNSM.a(SystemColors.Control, SystemColors.Highlight, 0.1f);
-						Color c2 = JNSM.a(c1, SystemColors.Window, 0.33f);
+						Color c1 = PaintHelper.BlendColors(SystemColors.Control, SystemColors.Highlight, 0.1f);
+						Color c2 = PaintHelper.BlendColors(c1, SystemColors.Window, 0.33f);
 						// Average of R, G and B scaled to 0..1. For example, (240,240,240) gives
 						// 0.94.
 						float luminance = (c2.R + c2.G + c2.B) / 3.0F / 255.0F;
@@ -1043,7 +1043,7 @@ namespace Janus.Windows.CalendarCombo
 							// For a luminance of 0.94, mix = 0.49, so the colour is mixed with
 							// black at 1 - 0.49 = 0.51 before the window colour is added.
 							float mix = luminance - 0.45f;
-							defaultBackColor = JNSM.a(JNSM.a(c1, Color.Black, 1 - mix), SystemColors.Window, (float) 0.33);
+							defaultBackColor = PaintHelper.BlendColors(PaintHelper.BlendColors(c1, Color.Black, 1 - mix), SystemColors.Window, (float) 0.33);
 						}
 						else
 							defaultBackColor = c2;
@@ -1051,7 +1051,7 @@ namespace Janus.Windows.CalendarCombo
 						break;
 					case (PredefinedStyle.Pressed):
 					case (PredefinedStyle.Selected):
-						defaultBackColor = JNSM.a(SystemColors.Highlight, SystemColors.Window, 0.5F);
+						defaultBackColor = PaintHelper.BlendColors(SystemColors.Highlight, SystemColors.Window, 0.5F);
 						defaultGradientMode = BackgroundGradientMode.Solid;
 						break;
 					case (PredefinedStyle.Trailing):

@@ -277,9 +277,29 @@ namespace Janus.Windows.CalendarCombo
                 get { return m_trialData;}
             }
 
+            internal LicenseDetails GetDetails()
+            {
+                return new LicenseDetails(m_trial, m_trialData);
+            }
+
             #endregion
         }
 
+
+        /// <summary>
+        /// What a granted licence says of itself: whether it is a trial, and the trial's state.
+        /// </summary>
+        internal class LicenseDetails
+        {
+            internal readonly bool Trial;
+            internal readonly CalendarTrial TrialData;
+
+            internal LicenseDetails(bool trial, CalendarTrial trialData)
+            {
+                Trial = trial;
+                TrialData = trialData;
+            }
+        }
 
         /// <summary>
         /// Trial state read from, and written back to, a registry value under ClassesRoot when the

@@ -11,7 +11,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Defines the appearance of an CalendarCombo control and drop-down calendar.
 	/// </summary>
 	[TypeConverter(typeof(ExpandableObjectConverter))]
-	public class ControlStyle : ICalendarStyleOwner
+	public partial class ControlStyle : ICalendarStyleOwner
 	{
 		/// <summary>
 		/// Owner that is told of every change; it may be null, and then changes are not passed on
@@ -58,9 +58,9 @@ namespace Janus.Windows.CalendarCombo
 				this.hoverBorderPen.Dispose();
 				this.hoverBorderPen = null;
 			}
-            this.FormatStyle.ms();
-            this.HotFormatStyle.ms();
-            this.PressedFormatStyle.ms();		
+            this.FormatStyle.DisposeResources();
+            this.HotFormatStyle.DisposeResources();
+            this.PressedFormatStyle.DisposeResources();		
         }
 
 		private void OnChanged()
@@ -114,9 +114,9 @@ namespace Janus.Windows.CalendarCombo
 
 		internal void UpdateFormatStyles()
 		{
-            this.FormatStyle.a(this.VisualStyle);
-            this.HotFormatStyle.a(this.VisualStyle);
-            this.PressedFormatStyle.a(this.VisualStyle);
+            this.FormatStyle.ApplyVisualStyle(this.VisualStyle);
+            this.HotFormatStyle.ApplyVisualStyle(this.VisualStyle);
+            this.PressedFormatStyle.ApplyVisualStyle(this.VisualStyle);
 		}
 
 		/// <summary>
@@ -379,9 +379,9 @@ namespace Janus.Windows.CalendarCombo
 		{
             if (this.VisualStyle != VisualStyle.Office2003)
             {
-                this.PressedFormatStyle.a(this.VisualStyle);
-                this.HotFormatStyle.a(this.VisualStyle);
-                this.FormatStyle.a(this.VisualStyle);
+                this.PressedFormatStyle.ApplyVisualStyle(this.VisualStyle);
+                this.HotFormatStyle.ApplyVisualStyle(this.VisualStyle);
+                this.FormatStyle.ApplyVisualStyle(this.VisualStyle);
             }
 			if (this.hoverBorderPen != null)
 			{
@@ -401,13 +401,13 @@ namespace Janus.Windows.CalendarCombo
 			{
 				if (pressed)
 				{
-					brush = this.PressedFormatStyle.a(clientRectangle);
+					brush = this.PressedFormatStyle.GetBackgroundBrush(clientRectangle);
 					pen = this.HoverBorderPen;
 				}
 				else if(hover)
 				{
 					pen = this.HoverBorderPen;
-					brush = this.HotFormatStyle.a(clientRectangle);
+					brush = this.HotFormatStyle.GetBackgroundBrush(clientRectangle);
 				}
 				if (brush == null)
 				{
@@ -423,11 +423,11 @@ namespace Janus.Windows.CalendarCombo
 						((LinearGradientBrush)brush).Blend = b;
 					}
 					else
-						brush = this.FormatStyle.a(clientRectangle);
+						brush = this.FormatStyle.GetBackgroundBrush(clientRectangle);
 				}
 			}
 			else
-				brush = this.FormatStyle.a(clientRectangle);
+				brush = this.FormatStyle.GetBackgroundBrush(clientRectangle);
 			return DrawButton(graphics, clientRectangle, hover, pressed, brush, pen);
 		}
 

@@ -112,9 +112,9 @@ namespace Janus.Windows.CalendarCombo
 					// A highlighted button takes the style's highlight pen for its border;
 					// otherwise the caller's pen is used.
 					if (dontRedraw || paintRight)
-						JNSM.DrawRectangle(g, style.HighLight, r);
+						PaintHelper.DrawFlatBorder(g, style.HighLight, r);
 					else
-						JNSM.DrawRectangle(g, borders, r);
+						PaintHelper.DrawFlatBorder(g, borders, r);
 				}
 				else
 				{

@@ -12,7 +12,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Color scheme and cached pens for drawing buttons and selections. Pens and brushes are
 	/// created lazily and must be released with Dispose.
 	/// </summary>
-	internal class JNSP
+	internal partial class JNSP
 	{
 		internal Color CommonLeftColor;
 		internal Color SelectionBorder;
@@ -278,7 +278,7 @@ namespace Janus.Windows.CalendarCombo
 			get
 			{
 				if (this.borderPen == null)
-					this.borderPen = new Pen(JNSM.Blend(ButtonFace, ThemeBorder, 0.75f));
+					this.borderPen = new Pen(PaintHelper.BlendColors(ButtonFace, ThemeBorder, 0.75f));
 				return this.borderPen;
 			}
 		}
@@ -288,7 +288,7 @@ namespace Janus.Windows.CalendarCombo
 			get
 			{
 				if (this.topBottomPen == null)
-					this.topBottomPen = new Pen(JNSM.Blend(ButtonFace, ThemeBorder, 0.5f));
+					this.topBottomPen = new Pen(PaintHelper.BlendColors(ButtonFace, ThemeBorder, 0.5f));
 				return this.topBottomPen;
 			}
 		}
@@ -312,7 +312,7 @@ namespace Janus.Windows.CalendarCombo
 			get
 			{
 				if (this.silverPen == null)
-					this.silverPen = new Pen(JNSM.Blend(DarkColor, ButtonFace, 0.35f));
+					this.silverPen = new Pen(PaintHelper.BlendColors(DarkColor, ButtonFace, 0.35f));
 				return this.silverPen;
 			}
 		}
@@ -322,7 +322,7 @@ namespace Janus.Windows.CalendarCombo
 			get
 			{
 				if (this.darkGrayPen == null)
-					this.darkGrayPen = new Pen(JNSM.Blend(DarkColor, ButtonFace, 0.1f));
+					this.darkGrayPen = new Pen(PaintHelper.BlendColors(DarkColor, ButtonFace, 0.1f));
 				return this.darkGrayPen;
 			}
 		}
@@ -410,8 +410,8 @@ namespace Janus.Windows.CalendarCombo
 				// keeps the gradient defined when Rect has zero height.
 				brush = new LinearGradientBrush(
 					new Rectangle(Rect.X, Rect.Y - 1, Rect.Width, Rect.Height + 1),
-					JNSM.Blend(LightColor, ThemeAccent, 0.5f),
-					JNSM.Blend(Color.Red, ThemeAccent, 0.35f), 90);
+					PaintHelper.BlendColors(LightColor, ThemeAccent, 0.5f),
+					PaintHelper.BlendColors(Color.Red, ThemeAccent, 0.35f), 90);
 				Pen pen = new Pen(brush);
 				graphics.DrawLine(pen, Rect.Left, Rect.Top, Rect.Right - 1, Rect.Top);
 				graphics.DrawLine(pen, Rect.Left, Rect.Bottom - 1, Rect.Left, Rect.Top);
@@ -515,7 +515,7 @@ namespace Janus.Windows.CalendarCombo
 				if (inflateBorder)
 					r2.Inflate(1, 1);
 				Pen pen = new Pen(SelectionBorder);
-				JNSM.DrawRectangle(graphics, pen, r2);
+				PaintHelper.DrawFlatBorder(graphics, pen, r2);
 				pen.Dispose();
 				pen = null;
 			}

@@ -49,12 +49,12 @@ namespace Janus.Windows.CalendarCombo
 			Pen pen = new Pen(color);
 			// The returned rectangle is used for the second, inner outline, which is drawn in the
 			// window color.
-			r = JNSM.DrawRectangle(graphics, pen, r);
+			r = PaintHelper.DrawFlatBorder(graphics, pen, r);
 			pen.Dispose();
 			pen = null;
 
 			pen = new Pen(SystemColors.Window);
-			JNSM.DrawRectangle(graphics, pen, r);
+			PaintHelper.DrawFlatBorder(graphics, pen, r);
 			pen.Dispose();
 			pen = null;
 			JNSO.CloseThemeData(ref hTheme);
@@ -279,5 +279,25 @@ namespace Janus.Windows.CalendarCombo
 		}
 		#endregion
 		#endregion
+	
+		/// <summary>
+		/// Draws a Calendar footer button (Today, None) as a themed button with its text, or, with
+		/// no theme data, as a face filled from color to gradientColor.
+		/// </summary>
+		public static void DrawShape(Graphics graphics, Rectangle Rect, Font font, string text, Color color, Color gradientColor)
+		{
+			if (DrawXPButtonText(graphics, Rect, font, text, false, false))
+				return;
+			if (Rect.Width > 0 && Rect.Height > 0)
+			{
+				using (Brush brush = new System.Drawing.Drawing2D.LinearGradientBrush(Rect, color, gradientColor, 90f))
+					graphics.FillRectangle(brush, Rect);
+			}
+			StringFormat format = new StringFormat();
+			format.Alignment = StringAlignment.Center;
+			format.LineAlignment = StringAlignment.Center;
+			graphics.DrawString(text, font, SystemBrushes.ControlText, Rect, format);
+			format.Dispose();
+		}
 	}
 }

@@ -7,8 +7,10 @@ namespace Janus.Windows.CalendarCombo
 	/// <summary>
 	/// Drop-down calendar.
 	/// </summary>
-	internal class JNSR : Calendar
+	internal class ComboCalendar : Calendar
 	{
+		private CalendarCombo m_CalendarCombo;
+		private PopupHost host;
 		private IntPtr hwndFocus = IntPtr.Zero;
 		private Timer t;
 		private bool bDoubleClick;
@@ -18,7 +20,7 @@ namespace Janus.Windows.CalendarCombo
 		/// Constructor
 		/// </summary>
 		/// <param name="calendarCombo"></param>
-		internal JNSR(CalendarCombo calendarCombo) : base()
+		internal ComboCalendar(CalendarCombo calendarCombo) : base()
 		{
 			this.m_CalendarCombo = calendarCombo;
 		}
@@ -39,7 +41,7 @@ namespace Janus.Windows.CalendarCombo
 				base.WndProc(ref msg);
 				if (this.bDoubleClick && msg.LParam == IntPtr.Zero && this.Visible)
 				{
-					JNSM.SetMessageFilter(this, true);
+					PaintHelper.SetMessageFilter(this, true);
 					this.bDoubleClick = false;
 					return;
 				}
@@ -69,18 +71,15 @@ namespace Janus.Windows.CalendarCombo
 		/// <param name="rows"></param>
 		protected internal override void Drop(Rectangle rect, object owner, int columns, int rows)
 		{
-			this.m_dropped = true;
-			this.m_Owner = (IDropDownOwner)owner;
+			this.droppedDownControl = true;
+			this.dropOwner = (IDropDownOwner)owner;
 			ComputeDroppedControlSize(columns, rows);
 			base.ClearSelected();
 			base.RefreshItems(true);
-			// Removing the managed parent and setting a null native parent makes the popup a
-			// top-level window that is not clipped by the form.
-			this.Parent = null;
-			this.hwndFocus = JNSO.SetParent(this.Handle, IntPtr.Zero);
-			// Insert-after -1 puts it topmost; the flags keep the current size and position and
-			// show the window.
-			JNSO.SetWindowPos(this.Handle, (IntPtr)(-1), 0, 0, 0, 0, 0x43);
+			// The popup is hosted in a borderless topmost window of its own, so it is not clipped
+			// by the form (native reparenting through user32 is not there under Mono).
+			if (this.host == null)
+				this.host = new PopupHost();
 
 			// Right-aligns the popup with the owner rectangle and places it just below it.
 			int x = rect.Right - this.Bounds.Width;
@@ -110,9 +109,9 @@ namespace Janus.Windows.CalendarCombo
 				else
 					this.Height = SystemInformation.VirtualScreen.Bottom - rect.Bottom;
 			}
-			this.Location = pt;
 			base.RefreshItems(true);
 			this.Visible = true;
+			this.host.Show(this, new Rectangle(pt, this.Size));
 			this.Update();
 		}
 		#endregion
@@ -123,33 +122,33 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		protected internal override void UnDrop(bool cancel)
 		{
-			if (!m_dropped)
+			if (!droppedDownControl)
 				return;
 
 			// Closing and notifying are split so UnDrop2 can hide the popup without telling the
 			// owner.
 			this.UnDrop2(cancel);
 
-            this.m_dropped = false;
+            this.droppedDownControl = false;
 
-            if (this.m_Owner != null)
+            if (this.dropOwner != null)
             {
-                this.m_Owner.OnDropListHide(cancel);
-                this.m_Owner = null;
+                this.dropOwner.OnDropListHide(cancel);
+                this.dropOwner = null;
             }
         }
 
 		internal void UnDrop2(bool cancel)
 		{
-			this.m_dropped = false;
+			this.droppedDownControl = false;
 			this.Hide();
 
-			// Returns the popup to its previous native parent before the managed parent is set
-			// again.
-			JNSO.SetParent(this.Handle, this.hwndFocus);
+			// The popup's window is hidden and the calendar goes back to the combo.
+			if (this.host != null)
+				this.host.Close();
 			this.Parent = this.m_CalendarCombo;
 
-			JNSM.SetMessageFilter(this, false);
+			PaintHelper.SetMessageFilter(this, false);
 			this.hwndFocus = IntPtr.Zero;
 		}
 		#endregion
@@ -179,7 +178,7 @@ namespace Janus.Windows.CalendarCombo
 
 			// The filter is armed after a short delay so that this same click is not taken for a
 			// click outside.
-			if (base.Visible && this.m_dropped)
+			if (base.Visible && this.droppedDownControl)
 			{
 				t = new Timer();
 				t.Interval = 20;
@@ -191,7 +190,7 @@ namespace Janus.Windows.CalendarCombo
 		private void HandleElapsed(object sender, EventArgs e)
 		{
 			if (base.Visible)
-				JNSM.SetMessageFilter(this, true);
+				PaintHelper.SetMessageFilter(this, true);
 			if (t != null)
 			{
 				// The timer runs only once; it is stopped and disposed on its first tick.

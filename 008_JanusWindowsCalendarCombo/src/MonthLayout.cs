@@ -19,8 +19,8 @@ namespace Janus.Windows.CalendarCombo
 		private DateTime endDate;
 
 		private Rectangle bounds;
-		private JNSK[] dayHeaders;
-		private JNSK[,] days;
+		private CalendarDay[] dayHeaders;
+		private CalendarDay[,] days;
 		private Size monthSize;
 
 		private DateRange dateRange;
@@ -32,13 +32,13 @@ namespace Janus.Windows.CalendarCombo
 		{
 			// All cells are created up front and reused, so GetDay and GetDayHeader never return
 			// null.
-			dayHeaders = new JNSK[7];
-			days = new JNSK[6, 7];
+			dayHeaders = new CalendarDay[7];
+			days = new CalendarDay[6, 7];
 			for (int a = 0; a < 7; a++) 
 			{
-				dayHeaders[a] = new JNSK();
+				dayHeaders[a] = new CalendarDay();
 				for (int b = 0; b < 6; b++) 
-					days[b, a] = new JNSK();
+					days[b, a] = new CalendarDay();
 			}
 		}
 
@@ -147,12 +147,12 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 
-		internal JNSK GetDayHeader(int i)
+		internal CalendarDay GetDayHeader(int i)
 		{
 			return dayHeaders[i];
 		}
 
-		internal JNSK GetDay(int i, int j) 
+		internal CalendarDay GetDay(int i, int j) 
 		{
 			return days[i, j];
 		}
@@ -197,7 +197,7 @@ namespace Janus.Windows.CalendarCombo
 		/// Returns null for dates outside dateRange. The offset counts whole days from firstDate:
 		/// for example, the 3rd day after it is row 0, column 3, and the 9th is row 1, column 2.
 		/// </summary>
-		internal JNSK GetDayAt(DateTime date)
+		internal CalendarDay GetDayAt(DateTime date)
 		{
 			if (date >= dateRange.lowerDate && date <= dateRange.upperDate) 
 			{
@@ -219,38 +219,196 @@ namespace Janus.Windows.CalendarCombo
 		/// Points outside the span of the first and last cells return null. Otherwise the cell is
 		/// found by dividing the offset by cellSize.
 		/// </summary>
-		internal JNSK HitTest(int x, int y, bool snap)
+		internal CalendarDay HitTest(int x, int y, bool snap)
 		{
-			JNSK first = days[0, 0];
-			JNSK last = days[5, 6];
+			CalendarDay first = days[0, 0];
+			CalendarDay last = days[5, 6];
 
-			if (y < first.a().Top || y > last.a().Bottom)
+			if (y < first.Bounds.Top || y > last.Bounds.Bottom)
 				return null;
-			if (x < first.a().Left || x > last.a().Right)
+			if (x < first.Bounds.Left || x > last.Bounds.Right)
 				return null;
 
-			x -= first.a().Left;
-			y -= first.a().Top;
+			x -= first.Bounds.Left;
+			y -= first.Bounds.Top;
 
 			int i = y / (cellSize.Height);
 			int j = x / (cellSize.Width);
 
-			JNSK result = days[i, j];
+			CalendarDay result = days[i, j];
 
 			// With snap set and c() false on the hit cell, the row is scanned: the first row to
 			// the right, other rows to the left, until a cell with c() true is found.
-			if (result.c() || !snap)
+			if (result.GetDayShow() || !snap)
 				return result;
 
 			int ic = j;
 			if (i == 0) 
-				while (!result.c()) 
+				while (!result.GetDayShow()) 
 					result = days[i, ic++];
 			else
-				while (!result.c())
+				while (!result.GetDayShow())
 					result = days[i, ic--];
 
 			return result;
+		}
+	
+		// The members the Calendar calls on a month shape: the header rectangle (the shape
+		// bounds), the week-number column (the label bounds), the day cells laid out under the
+		// header, and the dates of the month.
+		private Rectangle labelBounds;
+		private DateTime minDate = DateTime.MinValue;
+		private DateTime maxDate = DateTime.MaxValue;
+		private bool mouseOver;
+		private bool pressed;
+
+		internal Rectangle GetShapeBounds()
+		{
+			return bounds;
+		}
+
+		internal void SetShapeBounds(Rectangle shapeBounds)
+		{
+			bounds = shapeBounds;
+			titleBounds = shapeBounds;
+		}
+
+		internal Rectangle GetLabelBounds()
+		{
+			return labelBounds;
+		}
+
+		/// <summary>
+		/// Lays the month out at location: the header keeps the height of the shape bounds, the
+		/// week-number column is margin wide, the weekday row and six week rows have cells of
+		/// cellWidth by cellHeight. The shape bounds then span the whole month plus the gap.
+		/// </summary>
+		internal void SetBounds(int cellWidth, int cellHeight, int margin, Point location, Size gap)
+		{
+			int headerHeight = bounds.Height;
+			titleBounds = new Rectangle(location.X, location.Y, margin * 2 + cellWidth * 7, headerHeight);
+			int top = titleBounds.Bottom;
+			labelBounds = new Rectangle(location.X, top, margin, cellHeight * 7);
+			cellSize = new Size(cellWidth, cellHeight);
+			for (int column = 0; column < 7; column++)
+			{
+				int left = location.X + margin + column * cellWidth;
+				dayHeaders[column].Bounds = new Rectangle(left, top, cellWidth, cellHeight);
+				for (int row = 0; row < 6; row++)
+					days[row, column].Bounds = new Rectangle(left, top + cellHeight * (row + 1), cellWidth, cellHeight);
+			}
+			daysBounds = new Rectangle(location.X + margin, top + cellHeight, cellWidth * 7, cellHeight * 6);
+			monthSize = new Size(titleBounds.Width + gap.Width, headerHeight + cellHeight * 7 + gap.Height);
+			bounds = new Rectangle(location, monthSize);
+		}
+
+		internal CalendarDay GetHeaderDay(int i)
+		{
+			return GetDayHeader(i);
+		}
+
+		internal CalendarDay GetDayAt(int row, int column)
+		{
+			return GetDay(row, column);
+		}
+
+		internal CalendarDay HitTest(DateTime date)
+		{
+			return GetDayAt(date);
+		}
+
+		internal DateRange GetDateBounds()
+		{
+			return dateRange;
+		}
+
+		internal int GetMonthIndex()
+		{
+			return index;
+		}
+
+		internal int GetMonth()
+		{
+			return month;
+		}
+
+		internal void SetMonth(int value)
+		{
+			month = value;
+		}
+
+		internal int GetYear()
+		{
+			return year;
+		}
+
+		internal void SetYear(int value)
+		{
+			year = value;
+		}
+
+		internal string GetLabel()
+		{
+			return Caption;
+		}
+
+		internal void SetMinDate(DateTime value)
+		{
+			minDate = value;
+		}
+
+		internal void SetMaxDate(DateTime value)
+		{
+			maxDate = value;
+		}
+
+		internal void SetMouseOverState(bool value)
+		{
+			mouseOver = value;
+		}
+
+		internal void SetPressedState(bool value)
+		{
+			pressed = value;
+		}
+
+		/// <summary>
+		/// Fills the six weeks of the month from the week holding its first day. Days of the
+		/// neighbouring months show only before the first month and after the last one; days
+		/// outside MinDate..MaxDate are not available. The date range runs over the days shown.
+		/// </summary>
+		internal void SetIfFirstOrLast(bool first, bool last, CalendarDayOfWeek firstDayOfWeek, System.Globalization.DateTimeFormatInfo format)
+		{
+			isFirstMonth = first;
+			isLastMonth = last;
+			startDate = new DateTime(year, month, 1);
+			endDate = new DateTime(year, month, DateTime.DaysInMonth(year, month));
+			DayOfWeek weekStart = firstDayOfWeek == CalendarDayOfWeek.Default ? format.FirstDayOfWeek : (DayOfWeek)((int)firstDayOfWeek - 1);
+			int lead = ((int)startDate.DayOfWeek - (int)weekStart + 7) % 7;
+			// A month starting a year or so after DateTime.MinValue has no room for the week before.
+			firstDate = startDate.AddDays(-Math.Min(lead, (startDate - DateTime.MinValue).Days));
+			DateTime date = firstDate;
+			DateTime lastShown = endDate;
+			for (int row = 0; row < 6; row++)
+			{
+				for (int column = 0; column < 7; column++)
+				{
+					CalendarDay day = days[row, column];
+					bool trailing = date < startDate || date > endDate;
+					day.Date = date;
+					day.Text = date.Day.ToString(format);
+					day.IsTrailing = trailing;
+					day.IsToday = date == DateTime.Today;
+					day.IsEnabled = date >= minDate.Date && date <= maxDate;
+					day.SetDayShow(!trailing || (first && date < startDate) || (last && date > endDate));
+					day.SetIsBolded(false);
+					if (day.GetDayShow())
+						lastShown = date;
+					if (date < DateTime.MaxValue.Date)
+						date = date.AddDays(1);
+				}
+			}
+			dateRange = new DateRange(first ? firstDate : startDate, lastShown);
 		}
 	}
 }

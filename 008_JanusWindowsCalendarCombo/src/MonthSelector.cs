@@ -104,7 +104,7 @@ namespace Janus.Windows.CalendarCombo
 			this.isDropped = false;
 			if (this.calendar != null)
 			{
-				this.calendar.a(this.selectedMonth);
+				this.calendar.OnDayClick(this.selectedMonth);
 			}
 		}
 
@@ -156,8 +156,8 @@ namespace Janus.Windows.CalendarCombo
 				// matter.
 				if (this.selectedMonth != null && dt.Month == ((DateTime)this.selectedMonth).Month && dt.Year == ((DateTime)this.selectedMonth).Year)
 				{
-					e.Graphics.FillRectangle(this.selectedStyle.a(r), r);
-                    e.Graphics.DrawString(dt.ToString("MMMM yyyy", Application.CurrentCulture), this.Font, this.selectedStyle.b(SystemColors.Highlight), r, sf);
+					e.Graphics.FillRectangle(this.selectedStyle.GetBackgroundBrush(r), r);
+                    e.Graphics.DrawString(dt.ToString("MMMM yyyy", Application.CurrentCulture), this.Font, this.selectedStyle.GetForeBrush(SystemColors.Highlight), r, sf);
 				}
 				else
 				{
@@ -182,7 +182,7 @@ namespace Janus.Windows.CalendarCombo
                 borderPen.Dispose();
                 borderPen = null;
             }
-            selectedStyle.ms();
+            selectedStyle.DisposeResources();
 		}
 
         internal object SelectedMonth
@@ -224,6 +224,49 @@ namespace Janus.Windows.CalendarCombo
 	                }
 				}
 			}
+		}
+	
+		// The members the Calendar sets before dropping the list and reads back: the month it
+		// starts on (the selected one), the style of the selected row, the border color, and the
+		// limits of the months offered.
+		internal void Start(DateTime month)
+		{
+			this.selectedMonth = month;
+			this.firstMonth = month.AddMonths(-3);
+		}
+
+		internal object Value
+		{
+			get { return this.SelectedMonth; }
+		}
+
+		internal CalendarFormatStyle DayStyle
+		{
+			get { return this.selectedStyle; }
+			set { this.selectedStyle = value; }
+		}
+
+		internal Color hostColor
+		{
+			get { return this.borderColor; }
+			set { this.borderColor = value; }
+		}
+
+		internal DateTime MinDate
+		{
+			get { return this.LowerLimit; }
+			set { this.LowerLimit = value; }
+		}
+
+		internal DateTime MaxDate
+		{
+			get { return this.UpperLimit; }
+			set { this.UpperLimit = value; }
+		}
+
+		internal bool IsDropped
+		{
+			get { return this.isDropped; }
 		}
 	}
 }

@@ -270,5 +270,63 @@ namespace Janus.Windows.CalendarCombo
 
 			return result;
 		}
+	
+		/// <summary>
+		/// Gives a dropped calendar the mouse when asked, so that a click outside it closes it;
+		/// the keyboard focus stays with the combo, which hands the keys on.
+		/// </summary>
+		internal static void ActivateDropDown(Control control, bool focus)
+		{
+			if (focus)
+				SetCapture(control, true);
+		}
+
+		private static readonly Hashtable messageFilters = new Hashtable();
+
+		/// <summary>
+		/// While set, a mouse button pressed outside the dropped calendar closes it as cancelled.
+		/// </summary>
+		internal static void SetMessageFilter(Control control, bool set)
+		{
+			PopupMessageFilter filter = (PopupMessageFilter)messageFilters[control];
+			if (set && filter == null)
+			{
+				filter = new PopupMessageFilter(control);
+				messageFilters[control] = filter;
+				Application.AddMessageFilter(filter);
+			}
+			else if (!set && filter != null)
+			{
+				messageFilters.Remove(control);
+				Application.RemoveMessageFilter(filter);
+			}
+		}
+
+		private class PopupMessageFilter : IMessageFilter
+		{
+			private readonly Control control;
+
+			internal PopupMessageFilter(Control control)
+			{
+				this.control = control;
+			}
+
+			public bool PreFilterMessage(ref Message m)
+			{
+				// WM_LBUTTONDOWN, WM_RBUTTONDOWN, WM_MBUTTONDOWN and their non-client forms.
+				if (m.Msg == 0x201 || m.Msg == 0x204 || m.Msg == 0x207 || m.Msg == 0xA1 || m.Msg == 0xA4 || m.Msg == 0xA7)
+				{
+					Control target = Control.FromHandle(m.HWnd);
+					if (target == null || (target != control && !control.Contains(target)))
+					{
+						SetMessageFilter(control, false);
+						Calendar calendar = control as Calendar;
+						if (calendar != null)
+							calendar.UnDrop(true);
+					}
+				}
+				return false;
+			}
+		}
 	}
 }
