@@ -22,10 +22,6 @@ namespace Janus.Windows.UI.CommandBars
         private string toolTipText = "";
         private readonly List<ToolStripItem> items = new List<ToolStripItem>();
 
-        public UICommand() : this("", "")
-        {
-        }
-
         public UICommand(string key) : this(key, "")
         {
         }

@@ -147,7 +147,7 @@ namespace Janus.Windows.EditControls
         {
         }
 
-        public UIComboBoxItem(string text, object value)
+        internal UIComboBoxItem(string text, object value)
         {
             Text = text;
             Value = value;
