@@ -103,9 +103,13 @@ SELECT
 	CAST(NULL AS float) AS [ROI],
 	P.PropertyNumberIndustrialUnits AS [PropertyNumberIndustrialUnits],
 	CAST(NULL AS varchar(255)) AS [Image1],
+	CAST(NULL AS image) AS [Photo1],
 	CAST(NULL AS varchar(255)) AS [Image2],
+	CAST(NULL AS image) AS [Photo2],
 	CAST(NULL AS varchar(255)) AS [Image3],
+	CAST(NULL AS image) AS [Photo3],
 	CAST(NULL AS varchar(255)) AS [Image4],
+	CAST(NULL AS image) AS [Photo4],
 	P.PropertySqFtResidential AS [PropertySqFtResidential],
 	P.PropertySqFtCommercial AS [PropertySqFtCommercial],
 	P.PropertySqFtRetail AS [PropertySqFtRetail],
@@ -114,7 +118,8 @@ SELECT
 	P.PropertyNotes AS [PropertyNotes],
 	P.PropertyResidentialDownPayment AS [PropertyResidentialDownPayment],
 	P.PropertyResidentialTaxes AS [PropertyResidentialTaxes],
-	P.PropertyResidentialInsurance AS [PropertyResidentialInsurance]
+	P.PropertyResidentialInsurance AS [PropertyResidentialInsurance],
+	CAST(NULL AS image) AS [Logo1]
 FROM tblProperty P
 LEFT JOIN tblPropertyFinancials PF ON PF.PropertyFinancialsPropertyUC_FK = P.PropertyUC
 LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
