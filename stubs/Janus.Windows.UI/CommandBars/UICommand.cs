@@ -1,8 +1,8 @@
 // Stands in for the Janus command bars' UICommand and its collection: a command named by its Key,
 // shown as a ToolStrip item in each bar or menu that holds it. A command in a bar or sub-menu whose
-// Key names a command of the manager takes that command's text, image, sub-commands and states
-// wherever its own are left unset. Clicking the item raises Click and then CommandClick of the bar
-// or menu and of the manager.
+// Key names a command of the manager takes that command's text, tool tip, image, sub-commands and
+// states wherever its own are left unset. Clicking the item raises Click and then CommandClick of
+// the bar or menu and of the manager.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -29,7 +29,7 @@ namespace Janus.Windows.UI.CommandBars
         public UICommand(string key, string text)
         {
             Key = key;
-            this.text = text;
+            this.text = text ?? "";
             Commands = new UICommandCollection(this);
         }
 
@@ -55,7 +55,7 @@ namespace Janus.Windows.UI.CommandBars
 
         public string ToolTipText
         {
-            get { return toolTipText; }
+            get { return toolTipText == "" && Master != null ? Master.ToolTipText : toolTipText; }
             set { toolTipText = value ?? ""; Changed(); }
         }
 

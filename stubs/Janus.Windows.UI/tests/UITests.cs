@@ -84,6 +84,9 @@ namespace Janus.Windows.UI.Tests
             Assert.Equal(2, tab.SelectedIndex);
             Assert.Equal(2, tab.SelectedTab.Index);
             Assert.Equal(3, tab.TabPages.Count);
+            pages[0].Enabled = false;
+            tab.SelectedIndex = 0;
+            Assert.Same(pages[2], tab.SelectedTab);
             form.Dispose();
         }
 
