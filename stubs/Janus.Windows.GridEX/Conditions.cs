@@ -10,76 +10,50 @@ namespace Janus.Windows.GridEX
     public class GridEXFilterCondition
     {
         private readonly List<GridEXFilterCondition> conditions = new List<GridEXFilterCondition>();
+        private LogicalOperator joinedBy;
         public GridEXFilterCondition() { }
         public GridEXFilterCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1)
         { Column = column; ConditionOperator = conditionOperator; Value1 = value1; }
-        public GridEXFilterCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1, object value2)
-            : this(column, conditionOperator, value1) { Value2 = value2; }
         public GridEXColumn Column { get; set; }
         public ConditionOperator ConditionOperator { get; set; }
         public object Value1 { get; set; }
-        public object Value2 { get; set; }
-        /// <summary>How this condition joins the one before it in its parent's list.</summary>
-        public LogicalOperator LogicalOperator { get; set; }
-        public List<GridEXFilterCondition> Conditions => conditions;
         public void AddCondition(GridEXFilterCondition condition) => AddCondition(LogicalOperator.And, condition);
         public void AddCondition(LogicalOperator logicalOperator, GridEXFilterCondition condition)
-        { condition.LogicalOperator = logicalOperator; conditions.Add(condition); }
+        { condition.joinedBy = logicalOperator; conditions.Add(condition); }
 
-        /// <summary>True when the row fits: its own test (if it names a column), then the sub-conditions left to right.</summary>
-        public bool Evaluate(GridEXRow row)
+        /// <summary>True when the row fits: its own test (if it names a column), then the added conditions left to right.</summary>
+        internal bool Evaluate(GridEXRow row)
         {
             bool? result = null;
-            if (Column != null) result = Test(row.Cells[Column].Value, ConditionOperator, Value1, Value2);
+            if (Column != null) result = Test(row.Cells[Column].Value);
             foreach (var c in conditions)
             {
                 bool r = c.Evaluate(row);
-                result = result == null ? r : (c.LogicalOperator == LogicalOperator.Or ? result.Value || r : result.Value && r);
+                result = result == null ? r : (c.joinedBy == LogicalOperator.Or ? result.Value || r : result.Value && r);
             }
             return result ?? true;
         }
 
-        internal static bool Test(object value, ConditionOperator op, object v1, object v2)
+        private bool Test(object value)
         {
-            bool empty = value == null || value is DBNull || Convert.ToString(value).Length == 0;
-            switch (op)
+            string s = Convert.ToString(value, CultureInfo.CurrentCulture), t = Convert.ToString(Value1, CultureInfo.CurrentCulture);
+            switch (ConditionOperator)
             {
-                case ConditionOperator.IsEmpty: return empty;
-                case ConditionOperator.NotIsEmpty: return !empty;
-                case ConditionOperator.IsNull: return value == null || value is DBNull;
-                case ConditionOperator.NotIsNull: return !(value == null || value is DBNull);
-            }
-            string s = Convert.ToString(value, CultureInfo.CurrentCulture), t = Convert.ToString(v1, CultureInfo.CurrentCulture);
-            switch (op)
-            {
+                case ConditionOperator.NotIsEmpty: return s.Length > 0;
                 case ConditionOperator.BeginsWith: return s.StartsWith(t, StringComparison.CurrentCultureIgnoreCase);
-                case ConditionOperator.EndsWith: return s.EndsWith(t, StringComparison.CurrentCultureIgnoreCase);
                 case ConditionOperator.Contains: return s.IndexOf(t, StringComparison.CurrentCultureIgnoreCase) >= 0;
-                case ConditionOperator.NotContains: return s.IndexOf(t, StringComparison.CurrentCultureIgnoreCase) < 0;
-                case ConditionOperator.Equal: return Compare(value, v1) == 0;
-                case ConditionOperator.NotEqual: return Compare(value, v1) != 0;
-                case ConditionOperator.GreaterThan: return Compare(value, v1) > 0;
-                case ConditionOperator.GreaterThanOrEqualTo: return Compare(value, v1) >= 0;
-                case ConditionOperator.LessThan: return Compare(value, v1) < 0;
-                case ConditionOperator.LessThanOrEqualTo: return Compare(value, v1) <= 0;
-                case ConditionOperator.Between: return Compare(value, v1) >= 0 && Compare(value, v2) <= 0;
+                default: return Compare(value, Value1) == 0;
             }
-            return false;
         }
 
-        /// <summary>Compares a cell value with a condition value, as numbers, dates or booleans where both read so, else as text.</summary>
+        /// <summary>Compares two values as booleans, dates or numbers where both read so, else as text.</summary>
         internal static int Compare(object a, object b)
         {
             bool an = a == null || a is DBNull, bn = b == null || b is DBNull;
             if (an || bn) return an && bn ? 0 : (an ? -1 : 1);
-            if (a is bool || b is bool)
-            {
-                if (TryBool(a, out bool x) && TryBool(b, out bool y)) return x.CompareTo(y);
-            }
-            if (a is DateTime || b is DateTime)
-            {
-                if (DateTime.TryParse(Convert.ToString(a), out var x) && DateTime.TryParse(Convert.ToString(b), out var y)) return x.CompareTo(y);
-            }
+            if ((a is bool || b is bool) && TryBool(a, out bool x) && TryBool(b, out bool y)) return x.CompareTo(y);
+            if ((a is DateTime || b is DateTime) && DateTime.TryParse(Convert.ToString(a), out var da) && DateTime.TryParse(Convert.ToString(b), out var db))
+                return da.CompareTo(db);
             if (double.TryParse(Convert.ToString(a), NumberStyles.Any, CultureInfo.CurrentCulture, out double p) &&
                 double.TryParse(Convert.ToString(b), NumberStyles.Any, CultureInfo.CurrentCulture, out double q)) return p.CompareTo(q);
             return string.Compare(Convert.ToString(a), Convert.ToString(b), StringComparison.CurrentCultureIgnoreCase);
@@ -97,46 +71,36 @@ namespace Janus.Windows.GridEX
 
     public class GridEXFormatCondition : GridEXFilterCondition
     {
-        public GridEXFormatCondition() { }
         public GridEXFormatCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1)
             : base(column, conditionOperator, value1) { }
-        public GridEXFormatCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1, object value2)
-            : base(column, conditionOperator, value1, value2) { }
         public string Key { get; set; } = "";
-        public GridEXFormatStyle FormatStyle { get; set; } = new GridEXFormatStyle();
-        /// <summary>The column styled; null styles the whole row.</summary>
-        public GridEXColumn TargetColumn { get; set; }
-        public bool Enabled { get; set; } = true;
+        public GridEXFormatStyle FormatStyle { get; } = new GridEXFormatStyle();
     }
-
-    public class GridEXFormatConditionCollection : GridEXItemList<GridEXFormatCondition> { }
 
     public class GridEXFormatStyle
     {
         public Color ForeColor { get; set; } = Color.Empty;
-        public Color BackColor { get; set; } = Color.Empty;
         public Font Font { get; set; }
         public float FontSize { get; set; }
         public TriState FontBold { get; set; }
         public TriState FontItalic { get; set; }
-        public TriState FontStrikeout { get; set; }
-        public TriState FontUnderline { get; set; }
-        public TextAlignment TextAlignment { get; set; }
-        public string Key { get; set; } = "";
+
+        internal Font FontOver(Font baseFont)
+        {
+            var f = Font ?? baseFont;
+            if (FontSize > 0) f = new Font(f.FontFamily, FontSize, f.Style);
+            var fs = f.Style;
+            if (FontBold != TriState.Empty) fs = FontBold == TriState.True ? fs | FontStyle.Bold : fs & ~FontStyle.Bold;
+            if (FontItalic != TriState.Empty) fs = FontItalic == TriState.True ? fs | FontStyle.Italic : fs & ~FontStyle.Italic;
+            return fs == f.Style ? f : new Font(f, fs);
+        }
 
         /// <summary>Lays this style over a grid cell style.</summary>
         internal void ApplyTo(System.Windows.Forms.DataGridViewCellStyle style, Font baseFont)
         {
             if (!ForeColor.IsEmpty) style.ForeColor = ForeColor;
-            if (!BackColor.IsEmpty) style.BackColor = BackColor;
-            var font = Font ?? style.Font ?? baseFont;
-            if (FontSize > 0) font = new Font(font.FontFamily, FontSize, font.Style);
-            var fs = font.Style;
-            fs = Flag(fs, FontBold, FontStyle.Bold); fs = Flag(fs, FontItalic, FontStyle.Italic);
-            fs = Flag(fs, FontStrikeout, FontStyle.Strikeout); fs = Flag(fs, FontUnderline, FontStyle.Underline);
-            if (Font != null || FontSize > 0 || fs != font.Style) style.Font = new Font(font, fs);
+            var f = FontOver(style.Font ?? baseFont);
+            if (f != (style.Font ?? baseFont)) style.Font = f;
         }
-        private static FontStyle Flag(FontStyle fs, TriState t, FontStyle f) =>
-            t == TriState.True ? fs | f : t == TriState.False ? fs & ~f : fs;
     }
 }

@@ -67,26 +67,28 @@ namespace Janus.Windows.GridEX
             view.ColumnHeaderMouseClick += View_ColumnHeaderMouseClick;
             view.RowValidated += (s, e) => { if (e.RowIndex < rows.Count && rows[e.RowIndex].pending != null) CommitNewRecord(); };
             view.DataError += (s, e) => e.ThrowException = false;
-            view.CellDoubleClick += (s, e) => { if (e.RowIndex >= 0 && e.RowIndex < rows.Count) OnRowDoubleClick(new RowActionEventArgs(rows[e.RowIndex])); };
             view.Click += (s, e) => OnClick(e);
             view.DoubleClick += (s, e) => OnDoubleClick(e);
             view.MouseDown += (s, e) => OnMouseDown(e);
             view.MouseUp += (s, e) => OnMouseUp(e);
             view.MouseMove += (s, e) => OnMouseMove(e);
-            view.KeyDown += (s, e) => OnKeyDown(e);
+            view.KeyDown += (s, e) =>
+            {
+                OnKeyDown(e);
+                if (!e.Handled && e.KeyCode == Keys.Delete && AllowDelete == InheritableBoolean.True && !view.IsCurrentCellInEditMode) { DeleteSelected(); e.Handled = true; }
+            };
             view.KeyUp += (s, e) => OnKeyUp(e);
             view.KeyPress += (s, e) => { OnKeyPress(e); if (!e.Handled) IncrementalSearch(e.KeyChar); };
             view.Enter += (s, e) => OnEnter(e);
             view.Leave += (s, e) => OnLeave(e);
             RootTable = new GridEXTable();
             Layouts = new GridEXLayoutCollection(this);
-            DropDowns = new GridEXDropDownCollection(this);
+            DropDowns = new GridEXDropDownCollection();
             SelectedItems = new GridEXSelectedItemCollection(this);
         }
 
         #region Events
         public event EventHandler SelectionChanged;
-        public event EventHandler CurrentCellChanged;
         public event EventHandler RowCountChanged;
         public event EventHandler RecordAdded;
         public event EventHandler RecordsDeleted;
@@ -97,19 +99,13 @@ namespace Janus.Windows.GridEX
         public event ParseEditValueEventHandler ParseEditValue;
         public event ColumnActionEventHandler CellUpdated;
         public event ColumnActionEventHandler CellValueChanged;
-        public event ColumnActionEventHandler ColumnButtonClick;
         public event ColumnActionEventHandler LinkClicked;
-        public event ColumnActionEventHandler ColumnHeaderClick;
-        public event RowLoadEventHandler LoadingRow;
         public event RowLoadEventHandler FormattingRow;
-        public event RowActionEventHandler RowDoubleClick;
         public event RowActionEventHandler RowEditCanceled;
         public event RowActionCancelEventHandler DeletingRecord;
 
         protected virtual void OnSelectionChanged(EventArgs e) => SelectionChanged?.Invoke(this, e);
         protected virtual void OnFormattingRow(RowLoadEventArgs e) => FormattingRow?.Invoke(this, e);
-        protected virtual void OnLoadingRow(RowLoadEventArgs e) => LoadingRow?.Invoke(this, e);
-        protected virtual void OnRowDoubleClick(RowActionEventArgs e) => RowDoubleClick?.Invoke(this, e);
         #endregion
 
         /// <summary>Settings made between BeginInit and EndInit (the designer's) take effect together at EndInit.</summary>
@@ -226,7 +222,6 @@ namespace Janus.Windows.GridEX
             selected.Clear();
             if (current >= 0) selected.Add(current);
             PushSelection();
-            foreach (var r in rows) OnLoadingRow(new RowLoadEventArgs(r));
             if (rows.Count != oldCount) RowCountChanged?.Invoke(this, EventArgs.Empty);
             if (current != oldCurrent || rows.Count != oldCount) OnSelectionChanged(EventArgs.Empty);
         }
@@ -268,11 +263,7 @@ namespace Janus.Windows.GridEX
                         for (int level = from; level < groups.Count; level++)
                         {
                             var g = groups[level];
-                            result.Add(new GridEXRow(this, RowType.GroupHeader, null)
-                            {
-                                Group = g, GroupValue = vals[level],
-                                GroupCaption = (g.GroupPrefix ?? g.Column.Caption + ": ") + g.Column.FormatValue(vals[level])
-                            });
+                            result.Add(new GridEXRow(this, RowType.GroupHeader, null) { GroupCaption = g.Column.Caption + ": " + g.Column.FormatValue(vals[level]) });
                         }
                     last = vals;
                 }
@@ -297,7 +288,6 @@ namespace Janus.Windows.GridEX
                     if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
                     else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
                     else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
-                    else if (c.ButtonStyle == ButtonStyle.ButtonCell) dc = new DataGridViewButtonColumn { Text = c.ButtonText, UseColumnTextForButtonValue = c.ButtonText.Length > 0 };
                     else if (c.HasValueList && (c.EditType == EditType.DropDownList || c.EditType == EditType.Combo))
                     {
                         var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
@@ -327,7 +317,6 @@ namespace Janus.Windows.GridEX
         public GridEXRow GetRow() => current >= 0 && current < rows.Count ? rows[current] : null;
         public GridEXRow GetRow(int position) => rows[position];
         public GridEXRow[] GetRows() => rows.ToArray();
-        public GridEXRow CurrentRow => GetRow();
         public GridEXSelectedItemCollection SelectedItems { get; }
 
         /// <summary>Position of the current row; setting it makes that row current and selected.</summary>
@@ -340,7 +329,6 @@ namespace Janus.Windows.GridEX
                 current = value;
                 selected.Clear(); selected.Add(value);
                 PushSelection();
-                CurrentCellChanged?.Invoke(this, EventArgs.Empty);
                 OnSelectionChanged(EventArgs.Empty);
             }
         }
@@ -362,21 +350,16 @@ namespace Janus.Windows.GridEX
 
         /// <summary>The column under a point of the grid, or null.</summary>
         public GridEXColumn ColumnFromPoint(int x, int y) => ColumnAt(view.HitTest(x, y).ColumnIndex);
-        public GridEXColumn ColumnFromPoint() { var p = PointToClient(Cursor.Position); return ColumnFromPoint(p.X, p.Y); }
 
         internal IEnumerable<int> SelectedPositions() => selected.Where(p => p < rows.Count).ToList();
         internal bool IsSelected(int position) => selected.Contains(position);
 
-        internal void SelectRow(int position, bool on)
+        internal void SelectRow(int position)
         {
             if (position < 0 || position >= rows.Count) return;
-            if (on)
-            {
-                if (SelectionMode != SelectionMode.MultipleSelection) selected.Clear();
-                selected.Add(position);
-                if (current < 0 || !selected.Contains(current)) current = position;
-            }
-            else selected.Remove(position);
+            if (SelectionMode != SelectionMode.MultipleSelection) selected.Clear();
+            selected.Add(position);
+            if (current < 0 || !selected.Contains(current)) current = position;
             PushSelection();
             OnSelectionChanged(EventArgs.Empty);
         }
@@ -422,11 +405,9 @@ namespace Janus.Windows.GridEX
             int cur = view.CurrentCell?.RowIndex ?? -1;
             // The view passes through states with no current cell or no selected row while it is shown or moves; those are skipped.
             if ((cur < 0 && rows.Count > 0) || (now.Count == 0 && cur >= 0)) return;
-            bool moved = cur != current;
-            if (!moved && now.SetEquals(selected)) return;
+            if (cur == current && now.SetEquals(selected)) return;
             selected.Clear(); selected.UnionWith(now);
             current = cur;
-            if (moved) CurrentCellChanged?.Invoke(this, EventArgs.Empty);
             OnSelectionChanged(EventArgs.Empty);
         }
 
@@ -446,13 +427,6 @@ namespace Janus.Windows.GridEX
             if (position < 0 || position >= view.RowCount) return;
             try { if (!view.Rows[position].Displayed) view.FirstDisplayedScrollingRowIndex = position; } catch (InvalidOperationException) { }
         }
-        public void EnsureVisible() => EnsureVisible(current);
-
-        public void MoveFirst() => Row = 0;
-        public void MoveLast() => Row = rows.Count - 1;
-        public void MoveNext() => Row = current + 1;
-        public void MovePrevious() => Row = current - 1;
-        public void MoveTo(GridEXRow row) => Row = row.Position;
         #endregion
 
         #region Editing
@@ -477,7 +451,6 @@ namespace Janus.Windows.GridEX
             var value = cell.Value;
             if (view.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn)
                 e.Value = value is bool b ? b : !(value == null || value is DBNull) && Convert.ToBoolean(value);
-            else if (view.Columns[e.ColumnIndex] is DataGridViewButtonColumn && col.ButtonText.Length > 0) e.Value = col.ButtonText;
             else e.Value = cell.Text;
         }
 
@@ -512,7 +485,6 @@ namespace Janus.Windows.GridEX
             try { row.SetValue(col, args.Value); }
             catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is ArgumentException || ex is OverflowException) { return false; }
             DataChanged = true;
-            row.Cells[col].DataChanged = true;
             CellUpdated?.Invoke(this, new ColumnActionEventArgs(col));
             CellValueChanged?.Invoke(this, new ColumnActionEventArgs(col));
             return true;
@@ -522,7 +494,7 @@ namespace Janus.Windows.GridEX
         {
             var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
             if (col == null || row.RowType == RowType.GroupHeader || AllowEdit == InheritableBoolean.False) { e.Cancel = true; return; }
-            var args = new EditingCellEventArgs(col, row.GetValue(col));
+            var args = new EditingCellEventArgs(col);
             EditingCell?.Invoke(this, args);
             e.Cancel = args.Cancel;
         }
@@ -532,12 +504,8 @@ namespace Janus.Windows.GridEX
             var col = ColumnAt(e.ColumnIndex);
             if (col == null || e.RowIndex < 0 || rows[e.RowIndex].RowType == RowType.GroupHeader) return;
             if (current != e.RowIndex) Row = e.RowIndex;
-            if (view.Columns[e.ColumnIndex] is DataGridViewButtonColumn) ColumnButtonClick?.Invoke(this, new ColumnActionEventArgs(col));
-            else if (view.Columns[e.ColumnIndex] is DataGridViewLinkColumn) LinkClicked?.Invoke(this, new ColumnActionEventArgs(col));
+            if (view.Columns[e.ColumnIndex] is DataGridViewLinkColumn) LinkClicked?.Invoke(this, new ColumnActionEventArgs(col));
         }
-
-        /// <summary>Raises ColumnButtonClick for the given column on the current row, as a click on its button does.</summary>
-        internal void ClickColumnButton(GridEXColumn col) => ColumnButtonClick?.Invoke(this, new ColumnActionEventArgs(col));
 
         /// <summary>Drops the edit under way and the values typed into the new-record row.</summary>
         public void CancelCurrentEdit()
@@ -583,24 +551,26 @@ namespace Janus.Windows.GridEX
             RecordAdded?.Invoke(this, EventArgs.Empty);
         }
 
-        /// <summary>Deletes the selected record rows from the bound list; DeletingRecord may keep a row.</summary>
-        public void Delete()
+        /// <summary>The Delete key: deletes the selected records from the bound list; DeletingRecord may keep a row.</summary>
+        private void DeleteSelected()
         {
-            foreach (var p in SelectedPositions().OrderByDescending(p => p).ToList()) DeleteRow(rows[p], false);
+            var doomed = SelectedPositions().Select(p => rows[p]).Where(r => r.RowType == RowType.Record).ToList();
+            if (doomed.Count == 0) return;
+            suspend++;
+            try
+            {
+                foreach (var row in doomed)
+                {
+                    var args = new RowActionCancelEventArgs(row);
+                    DeletingRecord?.Invoke(this, args);
+                    if (args.Cancel) continue;
+                    if (row.DataRow is DataRowView drv) drv.Delete(); else list.Remove(row.DataRow);
+                    DataChanged = true;
+                }
+            }
+            finally { suspend--; }
             Refetch();
             RecordsDeleted?.Invoke(this, EventArgs.Empty);
-        }
-
-        internal void DeleteRow(GridEXRow row) { DeleteRow(row, true); }
-        private void DeleteRow(GridEXRow row, bool refetch)
-        {
-            if (row.RowType != RowType.Record) return;
-            var args = new RowActionCancelEventArgs(row);
-            DeletingRecord?.Invoke(this, args);
-            if (args.Cancel) return;
-            if (row.DataRow is DataRowView drv) drv.Delete(); else list.Remove(row.DataRow);
-            DataChanged = true;
-            if (refetch) { Refetch(); RecordsDeleted?.Invoke(this, EventArgs.Empty); }
         }
         #endregion
 
@@ -616,15 +586,9 @@ namespace Janus.Windows.GridEX
                 return;
             }
             if (col == null) return;
-            if (col.TextAlignment == TextAlignment.Far) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
-            else if (col.TextAlignment == TextAlignment.Center) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
-            rootTable.RowFormatStyle?.ApplyTo(e.CellStyle, Font);
-            col.CellStyle?.ApplyTo(e.CellStyle, Font);
             if (row.RowType == RowType.Record)
                 foreach (var fc in rootTable.FormatConditions)
-                    if (fc.Enabled && (fc.TargetColumn == null || fc.TargetColumn == col) && fc.Evaluate(row))
-                        fc.FormatStyle.ApplyTo(e.CellStyle, Font);
-            row.RowStyle?.ApplyTo(e.CellStyle, Font);
+                    if (fc.Evaluate(row)) fc.FormatStyle.ApplyTo(e.CellStyle, Font);
             row.Cells[col].FormatStyle?.ApplyTo(e.CellStyle, Font);
         }
 
@@ -632,13 +596,12 @@ namespace Janus.Windows.GridEX
         {
             var col = ColumnAt(e.ColumnIndex);
             if (col == null) return;
-            ColumnHeaderClick?.Invoke(this, new ColumnActionEventArgs(col));
-            if (AllowSort == InheritableBoolean.False || col.AllowSort == InheritableBoolean.False) return;
+            if (!AutomaticSort) return;
             var order = col.SortOrder == SortOrder.Ascending ? SortOrder.Descending : SortOrder.Ascending;
             suspend++;
             rootTable.SortKeys.Clear();
             suspend--;
-            rootTable.SortKeys.Add(col, order);
+            rootTable.SortKeys.Add(new GridEXSortKey(col, order));
             RebuildColumns();
         }
 
@@ -667,9 +630,6 @@ namespace Janus.Windows.GridEX
                 default: return GridArea.Boundary;
             }
         }
-        /// <summary>Position of the row at a point of the grid, or -1.</summary>
-        public int RowPositionFromPoint(int x, int y) => view.HitTest(x, y).RowIndex;
-        public int RowPositionFromPoint() { var p = PointToClient(Cursor.Position); return view.HitTest(p.X, p.Y).RowIndex; }
         #endregion
 
         #region Grid-wide settings that act
@@ -678,7 +638,6 @@ namespace Janus.Windows.GridEX
         private InheritableBoolean allowAddNew = InheritableBoolean.Default;
         public InheritableBoolean AllowAddNew { get => allowAddNew; set { allowAddNew = value; Refetch(); } }
         public InheritableBoolean AllowDelete { get; set; }
-        public InheritableBoolean AllowSort { get; set; } = InheritableBoolean.Default;
         private InheritableBoolean columnHeaders = InheritableBoolean.Default;
         public InheritableBoolean ColumnHeaders { get => columnHeaders; set { columnHeaders = value; view.ColumnHeadersVisible = value != InheritableBoolean.False; } }
         private SelectionMode selectionMode;
@@ -691,8 +650,7 @@ namespace Janus.Windows.GridEX
             {
                 gridLines = value;
                 view.CellBorderStyle = value == GridLines.None ? DataGridViewCellBorderStyle.None
-                    : value == GridLines.Horizontal ? DataGridViewCellBorderStyle.SingleHorizontal
-                    : value == GridLines.Vertical ? DataGridViewCellBorderStyle.SingleVertical : DataGridViewCellBorderStyle.Single;
+                    : value == GridLines.Horizontal ? DataGridViewCellBorderStyle.SingleHorizontal : DataGridViewCellBorderStyle.Single;
             }
         }
         private bool columnAutoResize;
@@ -701,7 +659,7 @@ namespace Janus.Windows.GridEX
             get => columnAutoResize;
             set { columnAutoResize = value; view.AutoSizeColumnsMode = value ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None; }
         }
-        private ScrollBars scrollBars = ScrollBars.Automatic;
+        private ScrollBars scrollBars;
         public ScrollBars ScrollBars
         {
             get => scrollBars;
@@ -709,13 +667,14 @@ namespace Janus.Windows.GridEX
             {
                 scrollBars = value;
                 view.ScrollBars = value == ScrollBars.None ? System.Windows.Forms.ScrollBars.None : value == ScrollBars.Vertical ? System.Windows.Forms.ScrollBars.Vertical
-                    : value == ScrollBars.Horizontal ? System.Windows.Forms.ScrollBars.Horizontal : System.Windows.Forms.ScrollBars.Both;
+                    : System.Windows.Forms.ScrollBars.Both;
             }
         }
         /// <summary>Typing in the grid moves to the first row whose SearchColumn text begins with what was typed.</summary>
         public IncrementalSearchMode IncrementalSearchMode { get; set; }
         public GridEXColumn SearchColumn { get; set; }
-        public bool AutomaticSort { get => AllowSort != InheritableBoolean.False; set => AllowSort = value ? InheritableBoolean.True : InheritableBoolean.False; }
+        /// <summary>A click on a column header sorts by that column.</summary>
+        public bool AutomaticSort { get; set; } = true;
         public EditMode EditMode { get; set; }
         public HideSelection HideSelection { get; set; }
         public bool GroupByBoxVisible { get; set; }

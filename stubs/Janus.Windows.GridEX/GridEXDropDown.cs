@@ -1,7 +1,6 @@
 // Stand-in for Janus.Windows.GridEX.GridEXDropDown (a grid of rows a column or a multi-column combo picks its value
 // from: ValueMember is stored, DisplayMember shown) and the grid's DropDowns collection.
 using System;
-using System.Linq;
 
 namespace Janus.Windows.GridEX
 {
@@ -9,17 +8,12 @@ namespace Janus.Windows.GridEX
     {
         public string ValueMember { get; set; } = "";
         public string DisplayMember { get; set; } = "";
-        public string Key { get; set; } = "";
         public GridEXColumnCollection Columns => RootTable.Columns;
 
         internal object ValueAt(int position) => Field(GetRow(position), ValueMember);
         internal string DisplayAt(int position) => Convert.ToString(Field(GetRow(position), DisplayMember.Length > 0 ? DisplayMember : ValueMember));
-        private object Field(GridEXRow row, string member)
-        {
-            if (row == null || row.RowType != RowType.Record) return null;
-            var p = FindProperty(member);
-            return p?.GetValue(row.DataRow);
-        }
+        private object Field(GridEXRow row, string member) =>
+            row == null || row.RowType != RowType.Record ? null : FindProperty(member)?.GetValue(row.DataRow);
         /// <summary>Position of the row whose ValueMember equals value, or -1.</summary>
         internal int PositionOfValue(object value)
         {
@@ -33,9 +27,6 @@ namespace Janus.Windows.GridEX
 
     public class GridEXDropDownCollection : GridEXItemList<GridEXDropDown>
     {
-        internal GridEXDropDownCollection(GridEX grid) { }
-        public GridEXDropDown this[string key] => items.FirstOrDefault(d => d.Key == key);
         public GridEXDropDown Add() => Add(new GridEXDropDown());
-        public GridEXDropDown Add(string key) => Add(new GridEXDropDown { Key = key });
     }
 }

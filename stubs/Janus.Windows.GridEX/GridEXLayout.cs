@@ -6,10 +6,8 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
 using System.Globalization;
-using System.IO;
 using System.Linq;
 using System.Reflection;
-using System.Text;
 using System.Xml.Linq;
 using Janus.Windows.Common.Layouts;
 
@@ -25,10 +23,11 @@ namespace Janus.Windows.GridEX
         public string LayoutString { get; set; } = "<GridEXLayoutData></GridEXLayoutData>";
         public object DataSource { get; set; }
         public string DataMember { get; set; } = "";
-        public GridEXLayout ParentLayout { get; internal set; }
+        internal GridEXLayout ParentLayout { get; set; }
         public GridEXLayoutCollection ChildLayouts { get; }
+        /// <summary>Images and other objects the designer keeps beside the layout string.</summary>
         public JanusLayoutReferenceCollection LayoutReferences { get; } = new JanusLayoutReferenceCollection();
-        public GridEX GridEX => grid ?? ParentLayout?.GridEX;
+        internal GridEX GridEX => grid ?? ParentLayout?.GridEX;
         public void SetDataBinding(object dataSource, string dataMember) { DataSource = dataSource; DataMember = dataMember ?? ""; }
         public bool IsCurrentLayout
         {
@@ -36,10 +35,6 @@ namespace Janus.Windows.GridEX
             set { if (value && GridEX != null) GridEX.CurrentLayout = this; else pendingCurrent = value; }
         }
         internal bool pendingCurrent;
-        /// <summary>Writes the grid's present state into this layout.</summary>
-        public void Update() { if (GridEX != null) LayoutString = GridEX.GetLayoutString(); }
-        public string GetXmlString() => LayoutString;
-        public GridEXLayout Clone() => new GridEXLayout { Key = Key, Description = Description, Tag = Tag, LayoutString = LayoutString, DataSource = DataSource, DataMember = DataMember };
         public override string ToString() => Description.Length > 0 ? Description : Key;
     }
 
@@ -48,14 +43,11 @@ namespace Janus.Windows.GridEX
         private readonly GridEX grid;
         internal GridEXLayout parent;
         internal GridEXLayoutCollection(GridEX grid) { this.grid = grid; }
-        public GridEXLayout this[string key] => items.FirstOrDefault(l => string.Equals(l.Key, key, StringComparison.OrdinalIgnoreCase));
         public override GridEXLayout Add(GridEXLayout layout)
         {
             Adopt(layout);
             return base.Add(layout);
         }
-        public new void AddRange(GridEXLayout[] layouts) { foreach (var l in layouts) Add(l); }
-        public GridEXLayout Add(string key) => Add(new GridEXLayout { Key = key });
         private void Adopt(GridEXLayout layout)
         {
             layout.grid = grid; layout.ParentLayout = parent;
@@ -118,28 +110,8 @@ namespace Janus.Windows.GridEX
         public GridEXLayout GetLayout() =>
             new GridEXLayout { grid = this, LayoutString = GetLayoutString(), DataSource = dataSource, DataMember = dataMember, Key = currentLayout?.Key ?? "" };
 
-        public void SaveLayoutFile(Stream stream)
-        {
-            var bytes = Encoding.UTF8.GetBytes(GetLayoutString());
-            stream.Write(bytes, 0, bytes.Length);
-        }
-        public void SaveLayoutFile(string fileName) { using (var f = File.Create(fileName)) SaveLayoutFile(f); }
-        public void LoadLayoutFile(Stream stream)
-        {
-            using (var r = new StreamReader(stream, Encoding.UTF8, true, 4096, true)) ApplyLayout(r.ReadToEnd());
-        }
-        public void LoadLayoutFile(string fileName) { using (var f = File.OpenRead(fileName)) LoadLayoutFile(f); }
-
-        private void ApplyLayout(string xml)
-        {
-            suspend++;
-            try { ApplyLayoutString(xml); } finally { suspend--; }
-            RebuildColumns();
-            Refetch();
-        }
-
         private static readonly string[] columnProps =
-            { "Caption", "DataMember", "Key", "Position", "Visible", "Width", "EditType", "ColumnType", "FormatString", "ShowInFieldChooser", "TextAlignment", "Bound" };
+            { "Caption", "DataMember", "Key", "Position", "Visible", "Width", "EditType", "ColumnType", "FormatString", "ShowInFieldChooser", "Bound", "ImageIndex" };
         private static readonly string[] gridProps =
             { "AllowEdit", "AllowAddNew", "AllowDelete", "ColumnHeaders", "GroupByBoxVisible", "SelectionMode", "HideSelection", "GridLines", "ColumnAutoResize", "EditMode" };
 
@@ -162,7 +134,7 @@ namespace Janus.Windows.GridEX
                 new XElement("FormatConditions", new XAttribute("Collection", "true"),
                     rootTable.FormatConditions.Select((f, i) => new XElement("Condition" + i, new XAttribute("ID", f.Key),
                         new XElement("ColIndex", cols.IndexOf(f.Column)), new XElement("ConditionOperator", f.ConditionOperator),
-                        new XElement("Value1", ToText(f.Value1)), new XElement("Value2", ToText(f.Value2)), new XElement("Key", f.Key),
+                        new XElement("Value1", ToText(f.Value1)), new XElement("Key", f.Key),
                         StyleElement(f.FormatStyle)))));
             var data = new XElement("GridEXLayoutData", root, Props(this, "x", gridProps).Elements());
             return data.ToString(SaveOptions.DisableFormatting);
@@ -172,9 +144,9 @@ namespace Janus.Windows.GridEX
         {
             var e = new XElement("FormatStyle");
             if (!s.ForeColor.IsEmpty) e.Add(new XElement("ForeColor", ToText(s.ForeColor)));
-            if (!s.BackColor.IsEmpty) e.Add(new XElement("BackColor", ToText(s.BackColor)));
             if (s.Font != null) e.Add(new XElement("Font", ToText(s.Font)));
-            foreach (var n in new[] { "FontBold", "FontItalic", "FontStrikeout", "FontUnderline" })
+            if (s.FontSize > 0) e.Add(new XElement("FontSize", ToText(s.FontSize)));
+            foreach (var n in new[] { "FontBold", "FontItalic" })
             {
                 var v = (TriState)typeof(GridEXFormatStyle).GetProperty(n).GetValue(s);
                 if (v != TriState.Empty) e.Add(new XElement(n, v));
@@ -245,13 +217,13 @@ namespace Janus.Windows.GridEX
                 {
                     rootTable.SortKeys.Clear();
                     foreach (var ke in root.Element("SortKeys")?.Elements() ?? Enumerable.Empty<XElement>())
-                        if (ColAt(ke) != null) rootTable.SortKeys.Add(ColAt(ke), OrderOf(ke));
+                        if (ColAt(ke) != null) rootTable.SortKeys.Add(new GridEXSortKey(ColAt(ke), OrderOf(ke)));
                 }
                 if (Given("Groups") || !incremental)
                 {
                     rootTable.Groups.Clear();
                     foreach (var ge in root.Element("Groups")?.Elements() ?? Enumerable.Empty<XElement>())
-                        if (ColAt(ge) != null) rootTable.Groups.Add(ColAt(ge), OrderOf(ge));
+                        if (ColAt(ge) != null) rootTable.Groups.Add(new GridEXGroup { Column = ColAt(ge), SortOrder = OrderOf(ge) });
                 }
                 if (Given("FormatConditions") || !incremental)
                 {
@@ -261,7 +233,6 @@ namespace Janus.Windows.GridEX
                         var fc = new GridEXFormatCondition(ColAt(fe), ConditionOperator.Equal, (string)fe.Element("Value1"))
                         { Key = (string)fe.Element("Key") ?? (string)fe.Attribute("ID") ?? "" };
                         if (fe.Element("ConditionOperator") != null) fc.ConditionOperator = (ConditionOperator)Enum.Parse(typeof(ConditionOperator), fe.Element("ConditionOperator").Value);
-                        if (!string.IsNullOrEmpty((string)fe.Element("Value2"))) fc.Value2 = (string)fe.Element("Value2");
                         if (fe.Element("FormatStyle") != null) SetProps(fc.FormatStyle, fe.Element("FormatStyle"));
                         rootTable.FormatConditions.Add(fc);
                     }

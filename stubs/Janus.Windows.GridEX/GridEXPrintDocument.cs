@@ -1,5 +1,5 @@
 // Stand-in for Janus.Windows.GridEX.GridEXPrintDocument: prints the visible columns and the rows of a grid, page by
-// page, with page header and footer texts.
+// page, under a page header and over a page footer.
 using System;
 using System.Drawing;
 using System.Drawing.Printing;
@@ -11,50 +11,37 @@ namespace Janus.Windows.GridEX
     {
         private int nextRow;
         public GridEX GridEX { get; set; }
-        public string PageHeaderLeft { get; set; } = "";
         public string PageHeaderCenter { get; set; } = "";
-        public string PageHeaderRight { get; set; } = "";
         public string PageFooterLeft { get; set; } = "";
         public string PageFooterCenter { get; set; } = "";
         public string PageFooterRight { get; set; } = "";
-        public GridEXFormatStyle PageHeaderFormatStyle { get; set; } = new GridEXFormatStyle();
-        public GridEXFormatStyle PageFooterFormatStyle { get; set; } = new GridEXFormatStyle();
-        public bool RepeatHeaders { get; set; } = true;
+        public GridEXFormatStyle PageHeaderFormatStyle { get; } = new GridEXFormatStyle();
+        public bool RepeatHeaders { get; set; }
         public FitColumnsMode FitColumns { get; set; }
         /// <summary>Number of the page being printed, from 1.</summary>
         public int Page { get; private set; }
         public int TotalPages { get; private set; }
 
         private Font BaseFont => GridEX?.Font ?? SystemFonts.DefaultFont;
-        private static Font StyleFont(GridEXFormatStyle s, Font b)
-        {
-            var f = s.Font ?? b;
-            if (s.FontSize > 0) f = new Font(f.FontFamily, s.FontSize, f.Style);
-            return s.FontBold == TriState.True ? new Font(f, f.Style | FontStyle.Bold) : f;
-        }
-        private float HeaderHeight(Graphics g) => g.MeasureString(PageHeaderLeft + "\n" + PageHeaderCenter + "\n" + PageHeaderRight, StyleFont(PageHeaderFormatStyle, BaseFont)).Height / 3f
-            * Math.Max(1, new[] { PageHeaderLeft, PageHeaderCenter, PageHeaderRight }.Max(t => t.Split('\n').Length)) + 6;
+        private float HeaderHeight(Graphics g) =>
+            g.MeasureString(PageHeaderCenter.Length > 0 ? PageHeaderCenter : " ", PageHeaderFormatStyle.FontOver(BaseFont)).Height + 6;
         private float RowHeight(Graphics g) => BaseFont.GetHeight(g) + 4;
 
-        /// <summary>Rows that fit on one page below the header, the column headings and above the footer.</summary>
-        private int RowsPerPage(Graphics g, Rectangle m)
-        {
-            float h = m.Height - HeaderHeight(g) - (RepeatHeaders ? RowHeight(g) : 0) - StyleFont(PageFooterFormatStyle, BaseFont).GetHeight(g) - 6;
-            return Math.Max(1, (int)(h / RowHeight(g)));
-        }
+        /// <summary>Rows that fit on one page below the header and the column headings and above the footer.</summary>
+        private int RowsPerPage(Graphics g, RectangleF m) =>
+            Math.Max(1, (int)((m.Height - HeaderHeight(g) - (RepeatHeaders ? RowHeight(g) : 0) - RowHeight(g)) / RowHeight(g)));
 
         protected override void OnBeginPrint(PrintEventArgs e)
         {
             nextRow = 0; Page = 0;
-            int rows = GridEX?.RowCount ?? 0;
+            var s = DefaultPageSettings;
+            var m = new RectangleF(0, 0, (s.Landscape ? s.PaperSize.Height : s.PaperSize.Width) - s.Margins.Left - s.Margins.Right,
+                (s.Landscape ? s.PaperSize.Width : s.PaperSize.Height) - s.Margins.Top - s.Margins.Bottom);
             using (var bmp = new Bitmap(1, 1))
             using (var g = Graphics.FromImage(bmp))
             {
-                var s = DefaultPageSettings;
-                var m = new Rectangle(s.Margins.Left, s.Margins.Top,
-                    (s.Landscape ? s.PaperSize.Height : s.PaperSize.Width) - s.Margins.Left - s.Margins.Right,
-                    (s.Landscape ? s.PaperSize.Width : s.PaperSize.Height) - s.Margins.Top - s.Margins.Bottom);
-                TotalPages = Math.Max(1, (rows + RowsPerPage(g, m) - 1) / RowsPerPage(g, m));
+                int perPage = RowsPerPage(g, m);
+                TotalPages = Math.Max(1, ((GridEX?.RowCount ?? 0) + perPage - 1) / perPage);
             }
             base.OnBeginPrint(e);
         }
@@ -62,44 +49,38 @@ namespace Janus.Windows.GridEX
         protected override void OnPrintPage(PrintPageEventArgs e)
         {
             Page++;
-            base.OnPrintPage(e); // callers set the page texts here
+            base.OnPrintPage(e); // the caller sets the page texts here
             var g = e.Graphics; var m = e.MarginBounds;
             var cols = GridEX == null ? new GridEXColumn[0] : GridEX.RootTable.Columns.Where(c => c.Visible).OrderBy(c => c.Position).ToArray();
             float total = cols.Sum(c => (float)c.Width);
             float scale = FitColumns != FitColumnsMode.NoFit && total > 0 ? m.Width / total : 1f;
-            var hf = StyleFont(PageHeaderFormatStyle, BaseFont);
-            float y = m.Top;
-            DrawThree(g, PageHeaderLeft, PageHeaderCenter, PageHeaderRight, hf, m, y);
+            float y = m.Top, rh = RowHeight(g);
+            var center = new StringFormat { Alignment = StringAlignment.Center };
+            g.DrawString(PageHeaderCenter, PageHeaderFormatStyle.FontOver(BaseFont), Brushes.Black, new RectangleF(m.Left, y, m.Width, HeaderHeight(g)), center);
             y += HeaderHeight(g);
-            float rh = RowHeight(g);
-            var bold = new Font(BaseFont, FontStyle.Bold);
-            if (RepeatHeaders || Page == 1)
+            using (var bold = new Font(BaseFont, FontStyle.Bold))
             {
-                float x = m.Left;
-                foreach (var c in cols) { g.DrawString(c.Caption, bold, Brushes.Black, new RectangleF(x, y, c.Width * scale, rh)); x += c.Width * scale; }
-                g.DrawLine(Pens.Black, m.Left, y + rh, m.Right, y + rh);
-                y += rh;
+                if (RepeatHeaders || Page == 1)
+                {
+                    float x = m.Left;
+                    foreach (var c in cols) { g.DrawString(c.Caption, bold, Brushes.Black, new RectangleF(x, y, c.Width * scale, rh)); x += c.Width * scale; }
+                    g.DrawLine(Pens.Black, m.Left, y + rh, m.Right, y + rh);
+                    y += rh;
+                }
+                for (int n = RowsPerPage(g, m); n > 0 && GridEX != null && nextRow < GridEX.RowCount; n--, nextRow++)
+                {
+                    var row = GridEX.GetRow(nextRow);
+                    float x = m.Left;
+                    if (row.RowType == RowType.GroupHeader) g.DrawString(row.GroupCaption, bold, Brushes.Black, m.Left, y);
+                    else foreach (var c in cols) { g.DrawString(row.Cells[c].Text, BaseFont, Brushes.Black, new RectangleF(x, y, c.Width * scale, rh)); x += c.Width * scale; }
+                    y += rh;
+                }
             }
-            int perPage = RowsPerPage(g, m);
-            for (int n = 0; n < perPage && GridEX != null && nextRow < GridEX.RowCount; n++, nextRow++)
-            {
-                var row = GridEX.GetRow(nextRow);
-                float x = m.Left;
-                if (row.RowType == RowType.GroupHeader) g.DrawString(row.GroupCaption, bold, Brushes.Black, m.Left, y);
-                else foreach (var c in cols) { g.DrawString(row.Cells[c].Text, BaseFont, Brushes.Black, new RectangleF(x, y, c.Width * scale, rh)); x += c.Width * scale; }
-                y += rh;
-            }
-            var ff = StyleFont(PageFooterFormatStyle, BaseFont);
-            DrawThree(g, PageFooterLeft, PageFooterCenter, PageFooterRight, ff, m, m.Bottom - ff.GetHeight(g));
+            var footer = new RectangleF(m.Left, m.Bottom - rh, m.Width, rh);
+            g.DrawString(PageFooterLeft, BaseFont, Brushes.Black, footer, new StringFormat { Alignment = StringAlignment.Near });
+            g.DrawString(PageFooterCenter, BaseFont, Brushes.Black, footer, center);
+            g.DrawString(PageFooterRight, BaseFont, Brushes.Black, footer, new StringFormat { Alignment = StringAlignment.Far });
             e.HasMorePages = GridEX != null && nextRow < GridEX.RowCount;
-        }
-
-        private static void DrawThree(Graphics g, string left, string center, string right, Font f, Rectangle m, float y)
-        {
-            var r = new RectangleF(m.Left, y, m.Width, m.Bottom - y);
-            g.DrawString(left, f, Brushes.Black, r, new StringFormat { Alignment = StringAlignment.Near });
-            g.DrawString(center, f, Brushes.Black, r, new StringFormat { Alignment = StringAlignment.Center });
-            g.DrawString(right, f, Brushes.Black, r, new StringFormat { Alignment = StringAlignment.Far });
         }
     }
 }

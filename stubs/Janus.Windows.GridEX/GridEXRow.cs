@@ -1,5 +1,6 @@
 // Stand-in for the Janus GridEX rows and cells (Janus.Windows.GridEX: GridEXRow, GridEXCell, GridEXCellCollection,
-// GridEXSelectedItem and its collection): a row wraps one item of the bound list (or a group header).
+// GridEXSelectedItem and its collection) and the grid's event arguments: a row wraps one item of the bound list (or a
+// group header, or the new-record row).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -14,39 +15,25 @@ namespace Janus.Windows.GridEX
         internal readonly GridEX grid;
         internal Dictionary<string, object> pending; // values typed into the new-record row
         internal bool formatted; // FormattingRow has been raised for the row as it now stands
+        internal string GroupCaption = "";
         internal GridEXRow(GridEX grid, RowType type, object dataRow)
         {
             this.grid = grid; RowType = type; DataRow = dataRow; Cells = new GridEXCellCollection(this);
         }
-        public GridEX GridEX => grid;
         public RowType RowType { get; }
         /// <summary>The bound item (a DataRowView for a DataTable).</summary>
-        public object DataRow { get; internal set; }
+        public object DataRow { get; }
         public int Position { get; internal set; }
         public int RowIndex => Position;
         public GridEXCellCollection Cells { get; }
-        public GridEXTable Table => grid.RootTable;
-        public object GroupValue { get; internal set; }
-        public string GroupCaption { get; internal set; } = "";
-        public GridEXGroup Group { get; internal set; }
-        public GridEXFormatStyle RowStyle { get; set; }
-        public bool Selected
-        {
-            get => grid.IsSelected(Position);
-            set => grid.SelectRow(Position, value);
-        }
-        public bool IsChecked { get => Selected; set => Selected = value; }
         public bool BeginEdit() { (DataRow as IEditableObject)?.BeginEdit(); return true; }
         public void EndEdit() { (DataRow as IEditableObject)?.EndEdit(); }
-        public void CancelEdit() { (DataRow as IEditableObject)?.CancelEdit(); }
-        public void Delete() => grid.DeleteRow(this);
 
         internal object GetValue(GridEXColumn column)
         {
             if (RowType == RowType.NewRecord) return pending != null && pending.TryGetValue(column.Key, out var v) ? v : null;
             if (DataRow == null || !column.Bound) return null;
-            var prop = grid.FindProperty(column.DataMember.Length > 0 ? column.DataMember : column.Key);
-            return prop?.GetValue(DataRow);
+            return grid.FindProperty(column.DataMember.Length > 0 ? column.DataMember : column.Key)?.GetValue(DataRow);
         }
 
         internal void SetValue(GridEXColumn column, object value)
@@ -72,25 +59,22 @@ namespace Janus.Windows.GridEX
 
     public class GridEXCell
     {
-        internal GridEXCell(GridEXRow row, GridEXColumn column) { Row = row; Column = column; }
-        public GridEXRow Row { get; }
-        public GridEXColumn Column { get; }
-        public object Value { get => Row.GetValue(Column); set => Row.SetValue(Column, value); }
+        private readonly GridEXRow row;
+        private readonly GridEXColumn column;
         private string text;
+        internal GridEXCell(GridEXRow row, GridEXColumn column) { this.row = row; this.column = column; }
+        public object Value { get => row.GetValue(column); set => row.SetValue(column, value); }
         /// <summary>The value as the grid shows it (value list text, format string), unless a text was set to show instead.</summary>
-        public string Text { get => text ?? Column.FormatValue(Value); set => text = value; }
+        public string Text { get => text ?? column.FormatValue(Value); set => text = value; }
         public Image Image { get; set; }
         public GridEXFormatStyle FormatStyle { get; set; }
-        public string ToolTipText { get; set; } = "";
-        public bool DataChanged { get; internal set; }
     }
 
-    public class GridEXCellCollection : IEnumerable<GridEXCell>
+    public class GridEXCellCollection
     {
         private readonly GridEXRow row;
         private readonly Dictionary<GridEXColumn, GridEXCell> cells = new Dictionary<GridEXColumn, GridEXCell>();
         internal GridEXCellCollection(GridEXRow row) { this.row = row; }
-        public int Count => row.grid.RootTable.Columns.Count;
         public GridEXCell this[GridEXColumn column]
         {
             get
@@ -100,18 +84,9 @@ namespace Janus.Windows.GridEX
                 return c;
             }
         }
-        public GridEXCell this[string key]
-        {
-            get
-            {
-                var col = row.grid.RootTable.Columns[key];
-                if (col == null) throw new ArgumentException("No column '" + key + "' in the grid.", nameof(key));
-                return this[col];
-            }
-        }
+        public GridEXCell this[string key] =>
+            this[row.grid.RootTable.Columns[key] ?? throw new ArgumentException("No column '" + key + "' in the grid.", nameof(key))];
         public GridEXCell this[int index] => this[row.grid.RootTable.Columns[index]];
-        public IEnumerator<GridEXCell> GetEnumerator() { foreach (var c in row.grid.RootTable.Columns) yield return this[c]; }
-        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
 
     public class GridEXSelectedItem
@@ -119,9 +94,7 @@ namespace Janus.Windows.GridEX
         private readonly GridEX grid;
         internal GridEXSelectedItem(GridEX grid, int position) { this.grid = grid; Position = position; }
         public int Position { get; }
-        public int RowIndex => Position;
-        public RowType RowType => GetRow()?.RowType ?? RowType.Record;
-        public GridEXTable Table => grid.RootTable;
+        public RowType RowType => grid.GetRow(Position).RowType;
         public GridEXRow GetRow() => grid.GetRow(Position);
     }
 
@@ -138,26 +111,24 @@ namespace Janus.Windows.GridEX
         public int Count => Items().Count;
         public GridEXSelectedItem this[int index] => Items()[index];
         public void Clear() => grid.ClearSelection();
-        public void Add(int position) => grid.SelectRow(position, true);
-        public void Add(GridEXRow row) => grid.SelectRow(row.Position, true);
+        public void Add(int position) => grid.SelectRow(position);
         public IEnumerator<GridEXSelectedItem> GetEnumerator() => Items().GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
 
     public class ColumnActionEventArgs : EventArgs
     {
-        public ColumnActionEventArgs(GridEXColumn column) { Column = column; }
+        internal ColumnActionEventArgs(GridEXColumn column) { Column = column; }
         public GridEXColumn Column { get; }
     }
     public class EditingCellEventArgs : CancelEventArgs
     {
-        public EditingCellEventArgs(GridEXColumn column, object value) { Column = column; Value = value; }
+        internal EditingCellEventArgs(GridEXColumn column) { Column = column; }
         public GridEXColumn Column { get; }
-        public object Value { get; set; }
     }
     public class UpdatingCellEventArgs : CancelEventArgs
     {
-        public UpdatingCellEventArgs(GridEXColumn column, object initialValue, object value) { Column = column; InitialValue = initialValue; Value = value; }
+        internal UpdatingCellEventArgs(GridEXColumn column, object initialValue, object value) { Column = column; InitialValue = initialValue; Value = value; }
         public GridEXColumn Column { get; }
         public object InitialValue { get; }
         public object Value { get; set; }
@@ -165,12 +136,12 @@ namespace Janus.Windows.GridEX
     /// <summary>Typed text about to be stored: ConvertedValue is the text read as the column's Type, ParseException why it could not be.</summary>
     public class ParseEditValueEventArgs : EventArgs
     {
-        public ParseEditValueEventArgs(GridEXColumn column, string value)
+        internal ParseEditValueEventArgs(GridEXColumn column, string value)
         {
             Column = column; Value = value;
             var t = Nullable.GetUnderlyingType(column.Type) ?? column.Type;
             if (value.Trim().Length == 0) { ConvertedValue = ""; return; }
-            if (value.Trim().Length > 0 && column.InputMask.Length > 0 && !double.TryParse(value, out _) && string.Equals(column.InputMask, "Number", StringComparison.OrdinalIgnoreCase))
+            if (string.Equals(column.InputMask, "Number", StringComparison.OrdinalIgnoreCase) && !double.TryParse(value, out _))
             { ParseException = new FormatException("'" + value + "' is not a number."); return; }
             try { ConvertedValue = t == typeof(object) || t == typeof(string) ? value : Convert.ChangeType(value, t); }
             catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException) { ParseException = ex; }
@@ -182,17 +153,17 @@ namespace Janus.Windows.GridEX
     }
     public class RowLoadEventArgs : EventArgs
     {
-        public RowLoadEventArgs(GridEXRow row) { Row = row; }
+        internal RowLoadEventArgs(GridEXRow row) { Row = row; }
         public GridEXRow Row { get; }
     }
     public class RowActionEventArgs : EventArgs
     {
-        public RowActionEventArgs(GridEXRow row) { Row = row; }
+        internal RowActionEventArgs(GridEXRow row) { Row = row; }
         public GridEXRow Row { get; }
     }
     public class RowActionCancelEventArgs : CancelEventArgs
     {
-        public RowActionCancelEventArgs(GridEXRow row) { Row = row; }
+        internal RowActionCancelEventArgs(GridEXRow row) { Row = row; }
         public GridEXRow Row { get; }
     }
     public delegate void ColumnActionEventHandler(object sender, ColumnActionEventArgs e);

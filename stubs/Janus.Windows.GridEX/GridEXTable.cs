@@ -1,15 +1,14 @@
-// Stand-in for the Janus GridEX table and column model (Janus.Windows.GridEX: GridEXTable, GridEXColumn,
-// GridEXSortKey, GridEXGroup and their collections, GridEXValueList).
+// Stand-in for the Janus GridEX table and column model (Janus.Windows.GridEX: GridEXTable, GridEXColumn, GridEXGroup
+// and their collections, GridEXValueListItemCollection).
 using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Data;
-using System.Drawing;
 using System.Linq;
 
 namespace Janus.Windows.GridEX
 {
-    /// <summary>A keyed list whose changes are reported to the grid that owns it.</summary>
+    /// <summary>A list whose changes are reported to the grid that owns it.</summary>
     public class GridEXItemList<T> : IEnumerable<T> where T : class
     {
         internal readonly List<T> items = new List<T>();
@@ -17,13 +16,9 @@ namespace Janus.Windows.GridEX
         public int Count => items.Count;
         public T this[int index] => items[index];
         public virtual T Add(T item) { items.Add(item); OnChanged(); return item; }
-        public void AddRange(T[] range) { items.AddRange(range); OnChanged(); }
-        public void Remove(T item) { items.Remove(item); OnChanged(); }
-        public void RemoveAt(int index) { items.RemoveAt(index); OnChanged(); }
+        public void AddRange(T[] range) { foreach (var i in range) Add(i); }
         public void Clear() { items.Clear(); OnChanged(); }
-        public bool Contains(T item) => items.Contains(item);
-        public int IndexOf(T item) => items.IndexOf(item);
-        public void Insert(int index, T item) { items.Insert(index, item); OnChanged(); }
+        internal int IndexOf(T item) => items.IndexOf(item);
         internal void OnChanged() => Changed?.Invoke();
         public IEnumerator<T> GetEnumerator() => items.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => items.GetEnumerator();
@@ -35,29 +30,23 @@ namespace Janus.Windows.GridEX
         public GridEXTable()
         {
             Columns = new GridEXColumnCollection(this);
-            SortKeys = new GridEXSortKeyCollection { Changed = Refresh };
-            Groups = new GridEXGroupCollection { Changed = Refresh };
-            FormatConditions = new GridEXFormatConditionCollection { Changed = Repaint };
+            SortKeys = new GridEXItemList<GridEXSortKey> { Changed = Refresh };
+            Groups = new GridEXItemList<GridEXGroup> { Changed = Refresh };
+            FormatConditions = new GridEXItemList<GridEXFormatCondition> { Changed = Repaint };
         }
-        public GridEX GridEX => grid;
-        public string Key { get; set; } = "";
-        public string Caption { get; set; } = "";
-        public string DataMember { get; set; } = "";
+        internal string Key { get; set; } = "";
+        internal string Caption { get; set; } = "";
         public GridEXColumnCollection Columns { get; }
-        public GridEXSortKeyCollection SortKeys { get; }
-        public GridEXGroupCollection Groups { get; }
-        public GridEXFormatConditionCollection FormatConditions { get; }
+        /// <summary>Sort keys come from layouts and from clicks on column headers.</summary>
+        internal GridEXItemList<GridEXSortKey> SortKeys { get; }
+        public GridEXItemList<GridEXGroup> Groups { get; }
+        public GridEXItemList<GridEXFormatCondition> FormatConditions { get; }
         private GridEXFilterCondition filter;
         public GridEXFilterCondition FilterCondition { get => filter; set { filter = value; Refresh(); } }
         /// <summary>Shows all rows again.</summary>
         public void RemoveFilter() => FilterCondition = null;
-        public GridEXFormatStyle RowFormatStyle { get; set; } = new GridEXFormatStyle();
-        public InheritableBoolean AllowEdit { get; set; }
-        public InheritableBoolean AllowAddNew { get; set; }
-        public InheritableBoolean AllowDelete { get; set; }
-        public InheritableBoolean AllowGroup { get; set; }
-        public InheritableBoolean AllowSort { get; set; }
-        public InheritableBoolean ColumnHeaders { get; set; }
+        private InheritableBoolean allowEdit;
+        public InheritableBoolean AllowEdit { get => allowEdit; set { allowEdit = value; ColumnsChanged(); } }
         public GridEXChildTableCollection ChildTables => new GridEXChildTableCollection(grid);
         internal void Refresh() => grid?.Refetch();
         internal void Repaint() => grid?.Invalidate(true);
@@ -75,41 +64,29 @@ namespace Janus.Windows.GridEX
     {
         private readonly GridEXTable table;
         internal GridEXColumnCollection(GridEXTable table) { this.table = table; Changed = table.ColumnsChanged; }
-        public GridEXTable Table => table;
-        public GridEXColumn this[string key]
-        {
-            get
-            {
-                foreach (var c in items) if (string.Equals(c.Key, key, StringComparison.OrdinalIgnoreCase)) return c;
-                return null;
-            }
-        }
+        public GridEXColumn this[string key] => items.FirstOrDefault(c => string.Equals(c.Key, key, StringComparison.OrdinalIgnoreCase));
         public override GridEXColumn Add(GridEXColumn column)
         {
             column.table = table;
             if (column.Position < 0) column.Position = items.Count;
             return base.Add(column);
         }
-        public GridEXColumn Add(string key) => Add(new GridEXColumn(key));
-        public GridEXColumn Add(string key, ColumnType type) => Add(new GridEXColumn(key, type));
-        public bool Contains(string key) => this[key] != null;
+        public GridEXColumn Add(string key, ColumnType type) => Add(new GridEXColumn(key) { ColumnType = type });
         /// <summary>The column shown at a position (columns in Position order).</summary>
         public GridEXColumn GetColumnInPosition(int position)
         {
             var ordered = items.OrderBy(c => c.Position).ThenBy(c => items.IndexOf(c)).ToList();
             return position >= 0 && position < ordered.Count ? ordered[position] : null;
         }
-        public void Remove(string key) { var c = this[key]; if (c != null) Remove(c); }
     }
 
     public class GridEXColumn
     {
         internal GridEXTable table;
-        public GridEXColumn() { ValueList = new GridEXValueListItemCollection(); }
-        public GridEXColumn(string key) : this() { Key = key; DataMember = key; Caption = key; }
-        public GridEXColumn(string key, ColumnType type) : this(key) { ColumnType = type; }
-        public GridEXTable Table => table;
+        public GridEXColumn() { }
+        internal GridEXColumn(string key) { Key = key; DataMember = key; Caption = key; }
         public string Key { get; set; } = "";
+        /// <summary>The bound field the column shows.</summary>
         public string DataMember { get; set; } = "";
         private string caption = "";
         public string Caption { get => caption; set { caption = value; table?.ColumnsChanged(); } }
@@ -121,32 +98,21 @@ namespace Janus.Windows.GridEX
         public int Width { get => width; set { width = value; table?.ColumnsChanged(); } }
         public int Index => table == null ? -1 : table.Columns.IndexOf(this);
         public bool ShowInFieldChooser { get; set; } = true;
-        public EditType EditType { get; set; }
-        public ColumnType ColumnType { get; set; }
+        private EditType editType;
+        public EditType EditType { get => editType; set { editType = value; table?.ColumnsChanged(); } }
+        private ColumnType columnType;
+        public ColumnType ColumnType { get => columnType; set { columnType = value; table?.ColumnsChanged(); } }
         public string FormatString { get; set; } = "";
-        public TextAlignment TextAlignment { get; set; }
-        public TextAlignment HeaderAlignment { get; set; }
         public bool HasValueList { get; set; }
         public bool LimitToList { get; set; }
-        public GridEXValueListItemCollection ValueList { get; }
+        public GridEXValueListItemCollection ValueList { get; } = new GridEXValueListItemCollection();
         public GridEXDropDown DropDown { get; set; }
-        public ButtonStyle ButtonStyle { get; set; }
-        public string ButtonText { get; set; } = "";
-        public bool Selectable { get; set; } = true;
+        /// <summary>False for a column no field is behind (its cells are set by the code).</summary>
         public bool Bound { get; set; } = true;
-        public int MaxLength { get; set; }
-        public string DefaultGroupFormatString { get; set; } = "";
-        public GridEXFormatStyle CellStyle { get; set; } = new GridEXFormatStyle();
-        public GridEXFormatStyle HeaderStyle { get; set; } = new GridEXFormatStyle();
-        public InheritableBoolean AllowSort { get; set; }
-        public InheritableBoolean AllowGroup { get; set; }
         public bool AllowSize { get; set; } = true;
-        public bool AllowRemove { get; set; } = true;
-        public bool AllowDrag { get; set; } = true;
-        public bool ActAsSelector { get; set; }
-        public object DefaultValue { get; set; }
         /// <summary>Value stored when the cell is left empty.</summary>
         public object EmptyStringValue { get; set; }
+        /// <summary>"Number" makes typed text that is not a number an error.</summary>
         public string InputMask { get; set; } = "";
         /// <summary>Image of ExternalImageList shown in an image column's cells that have none of their own.</summary>
         public int ImageIndex { get; set; } = -1;
@@ -157,12 +123,8 @@ namespace Janus.Windows.GridEX
             get => type ?? table?.grid?.FindProperty(DataMember.Length > 0 ? DataMember : Key)?.PropertyType ?? typeof(string);
             set => type = value;
         }
-        public object Tag { get; set; }
-        public SortOrder SortOrder
-        {
-            get { foreach (var k in table.SortKeys) if (k.Column == this) return k.SortOrder; return SortOrder.None; }
-        }
-        /// <summary>Text shown for a stored value: the value list's text, else the value in FormatString.</summary>
+        internal SortOrder? SortOrder => table?.SortKeys.FirstOrDefault(k => k.Column == this)?.SortOrder;
+        /// <summary>Text shown for a stored value: the value list's or drop-down's text, else the value in FormatString.</summary>
         internal string FormatValue(object value)
         {
             if (value == null || value is DBNull) return "";
@@ -174,44 +136,27 @@ namespace Janus.Windows.GridEX
         public override string ToString() => Key;
     }
 
-    public class GridEXSortKey
+    internal class GridEXSortKey
     {
-        public GridEXSortKey() { }
-        public GridEXSortKey(GridEXColumn column, SortOrder sortOrder) { Column = column; SortOrder = sortOrder; }
-        public GridEXColumn Column { get; set; }
-        public SortOrder SortOrder { get; set; } = SortOrder.Ascending;
-    }
-    public class GridEXSortKeyCollection : GridEXItemList<GridEXSortKey>
-    {
-        public GridEXSortKey Add(GridEXColumn column, SortOrder order) => Add(new GridEXSortKey(column, order));
+        internal GridEXSortKey(GridEXColumn column, SortOrder sortOrder) { Column = column; SortOrder = sortOrder; }
+        internal GridEXColumn Column { get; }
+        internal SortOrder SortOrder { get; }
     }
 
     public class GridEXGroup
     {
-        public GridEXGroup() { }
-        public GridEXGroup(GridEXColumn column) { Column = column; }
-        public GridEXGroup(GridEXColumn column, SortOrder sortOrder) { Column = column; SortOrder = sortOrder; }
         public GridEXColumn Column { get; set; }
-        public SortOrder SortOrder { get; set; } = SortOrder.Ascending;
-        public string GroupPrefix { get; set; }
-    }
-    public class GridEXGroupCollection : GridEXItemList<GridEXGroup>
-    {
-        public GridEXGroup Add(GridEXColumn column) => Add(new GridEXGroup(column));
-        public GridEXGroup Add(GridEXColumn column, SortOrder order) => Add(new GridEXGroup(column, order));
+        internal SortOrder SortOrder { get; set; }
     }
 
     public class GridEXValueListItem
     {
-        public GridEXValueListItem() { }
-        public GridEXValueListItem(object value, string text) { Value = value; Text = text; }
-        public object Value { get; set; }
-        public string Text { get; set; } = "";
-        public override string ToString() => Text;
+        internal GridEXValueListItem(object value, string text) { Value = value; Text = text; }
+        internal object Value { get; }
+        internal string Text { get; }
     }
     public class GridEXValueListItemCollection : GridEXItemList<GridEXValueListItem>
     {
-        public GridEXValueListItem Add(object value, string text) => Add(new GridEXValueListItem(value, text));
         /// <summary>Fills the list from a data source: one item per row, valueMember stored, displayMember shown.</summary>
         public void PopulateValueList(object dataSource, string valueMember, string displayMember)
         {
@@ -222,11 +167,8 @@ namespace Janus.Windows.GridEX
             foreach (var row in list) items.Add(new GridEXValueListItem(v?.GetValue(row), Convert.ToString(d?.GetValue(row))));
             OnChanged();
         }
-        internal GridEXValueListItem ByValue(object value)
-        {
-            foreach (var i in items) if (Equals(i.Value, value) || Convert.ToString(i.Value) == Convert.ToString(value)) return i;
-            return null;
-        }
+        internal GridEXValueListItem ByValue(object value) =>
+            items.FirstOrDefault(i => Equals(i.Value, value) || Convert.ToString(i.Value) == Convert.ToString(value));
     }
 
     /// <summary>Reads the rows of a data source and member the way binding does.</summary>

@@ -20,6 +20,7 @@ namespace Janus.Windows.GridEX.EditControls
                 TextAlign = value == TextAlignment.Far ? HorizontalAlignment.Right : value == TextAlignment.Center ? HorizontalAlignment.Center : HorizontalAlignment.Left;
             }
         }
+        // Settings the designer makes that only style the box.
         public ControlStyle ControlStyle { get; } = new ControlStyle();
         public VisualStyle VisualStyle { get; set; }
         public Font ButtonFont { get; set; }
@@ -27,21 +28,15 @@ namespace Janus.Windows.GridEX.EditControls
         public Point AutoScrollPosition { get; set; }
         public Size AutoScrollMinSize { get; set; }
         public Size AutoScrollMargin { get; set; }
-        public new System.Windows.Forms.BorderStyle BorderStyle { get => base.BorderStyle; set => base.BorderStyle = value; }
     }
 
-    public class EditBox : EditBase
-    {
-        public ButtonStyle ButtonStyle { get; set; }
-        public string ButtonText { get; set; } = "";
-        public event EventHandler ButtonClick;
-        protected virtual void OnButtonClick(EventArgs e) => ButtonClick?.Invoke(this, e);
-    }
+    public class EditBox : EditBase { }
 
-    /// <summary>A text box holding a number: the text is read as a number on leaving and shown in FormatString.</summary>
+    /// <summary>A text box holding a number: typing a number changes Value, leaving the box shows it in FormatString.</summary>
     public class NumericEditBox : EditBase
     {
         private object value = 0m;
+        private bool showing;
         public NumericEditBox() { TextAlignment = TextAlignment.Far; ShowValue(); }
         public NumericEditMode EditMode { get; set; }
         public NumericEditFormatMask FormatMask { get; set; }
@@ -75,19 +70,18 @@ namespace Janus.Windows.GridEX.EditControls
         private void ShowValue()
         {
             showing = true;
-            try { ShowText(); } finally { showing = false; }
+            try { base.Text = FormatValue(); } finally { showing = false; }
         }
 
-        private void ShowText()
+        private string FormatValue()
         {
-            if (value is DBNull || value == null) { base.Text = ""; return; }
+            if (value is DBNull || value == null) return "";
             var d = Convert.ToDecimal(value, CultureInfo.CurrentCulture);
+            string digits = DecimalDigits >= 0 ? DecimalDigits.ToString() : "";
             string fmt = FormatString.Length > 0 ? FormatString
-                : FormatMask == NumericEditFormatMask.Currency || FormatMask == NumericEditFormatMask.CurrencyFormat || FormatMask == NumericEditFormatMask.CurrencyGeneral
-                    ? "C" + (DecimalDigits >= 0 ? DecimalDigits.ToString() : "")
-                : FormatMask == NumericEditFormatMask.Percent ? "P" + (DecimalDigits >= 0 ? DecimalDigits.ToString() : "")
-                : DecimalDigits >= 0 ? "N" + DecimalDigits : "G";
-            base.Text = d.ToString(fmt, CultureInfo.CurrentCulture);
+                : FormatMask == NumericEditFormatMask.Currency || FormatMask == NumericEditFormatMask.CurrencyFormat || FormatMask == NumericEditFormatMask.CurrencyGeneral ? "C" + digits
+                : digits.Length > 0 ? "N" + digits : "G";
+            return d.ToString(fmt, CultureInfo.CurrentCulture);
         }
 
         /// <summary>Reads typed text as a number; currency signs, group separators and brackets for negatives are allowed.</summary>
@@ -96,7 +90,7 @@ namespace Janus.Windows.GridEX.EditControls
             text = (text ?? "").Trim();
             bool negative = text.StartsWith("(") && text.EndsWith(")");
             if (negative) text = text.Substring(1, text.Length - 2);
-            text = text.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "").Replace("%", "");
+            text = text.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "");
             bool ok = decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out d);
             if (ok && negative) d = -d;
             return ok;
@@ -108,8 +102,6 @@ namespace Janus.Windows.GridEX.EditControls
             set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else base.Text = value; }
         }
 
-        private bool showing;
-        /// <summary>Typing a number changes Value at once; the text is formatted when the box is left.</summary>
         protected override void OnTextChanged(EventArgs e)
         {
             if (!showing)
@@ -134,35 +126,18 @@ namespace Janus.Windows.GridEX.EditControls
     {
         private object value;
         private bool filling;
-        public MultiColumnCombo()
-        {
-            DropDownList = new GridEXDropDown();
-            DropDownList.RowCountChanged += (s, e) => FillItems();
-        }
-        public GridEXDropDown DropDownList { get; }
+        public MultiColumnCombo() { DropDownList.RowCountChanged += (s, e) => FillItems(); }
+        public GridEXDropDown DropDownList { get; } = new GridEXDropDown();
         public new object DataSource { get => DropDownList.DataSource; set { DropDownList.DataSource = value; FillItems(); } }
-        public string DataMember { get => DropDownList.DataMember; set { DropDownList.DataMember = value; FillItems(); } }
-        public new string DisplayMember { get => DropDownList.DisplayMember; set { DropDownList.DisplayMember = value; FillItems(); } }
-        public new string ValueMember { get => DropDownList.ValueMember; set => DropDownList.ValueMember = value; }
-        public event EventHandler ValueChanged;
-        public TextAlignment TextAlignment { get; set; }
-        public ControlStyle ControlStyle { get; } = new ControlStyle();
-        public VisualStyle VisualStyle { get; set; }
-        public bool ReadOnly { get; set; }
 
         /// <summary>The ValueMember of the chosen row; setting it chooses the row holding it (none when no row does).</summary>
         public object Value
         {
             get => value;
-            set
-            {
-                bool changed = !Equals(this.value, value);
-                this.value = value;
-                FillItems();
-                if (changed) ValueChanged?.Invoke(this, EventArgs.Empty);
-            }
+            set { this.value = value; FillItems(); }
         }
 
+        /// <summary>Lists the drop-down's rows by their DisplayMember and chooses the one holding Value.</summary>
         private void FillItems()
         {
             filling = true;
@@ -185,9 +160,7 @@ namespace Janus.Windows.GridEX.EditControls
         protected override void OnSelectedIndexChanged(EventArgs e)
         {
             base.OnSelectedIndexChanged(e);
-            if (filling) return;
-            var v = SelectedIndex < 0 ? null : DropDownList.ValueAt(SelectedIndex);
-            if (!Equals(v, value)) { value = v; ValueChanged?.Invoke(this, EventArgs.Empty); }
+            if (!filling) value = SelectedIndex < 0 ? null : DropDownList.ValueAt(SelectedIndex);
         }
     }
 }
