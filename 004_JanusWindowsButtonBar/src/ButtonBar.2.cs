@@ -14,7 +14,7 @@ namespace Janus.Windows.ButtonBar
 	/// <summary>
 	/// Represents a specialized menu control composed from groups that can contain buttons and controls.
 	/// </summary>
-	public partial class ButtonBar : Control, System.ComponentModel.ISupportInitialize, IJanusXmlLayoutsSupport, JNSK,IJanusControl
+	public partial class ButtonBar : Control, System.ComponentModel.ISupportInitialize, IJanusXmlLayoutsSupport, IButtonBarOwner,IJanusControl
 	{
 		#region  Private members.
 

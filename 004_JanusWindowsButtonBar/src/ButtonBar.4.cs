@@ -16,7 +16,7 @@ namespace Janus.Windows.ButtonBar
 	/// <summary>
 	/// Represents a Windows Forms control that contains a set of groups, each one with items.
 	/// </summary>
-	public partial class ButtonBar : System.Windows.Forms.Control, JNSK,
+	public partial class ButtonBar : System.Windows.Forms.Control, IButtonBarOwner,
 		System.ComponentModel.ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 		#region Private Members

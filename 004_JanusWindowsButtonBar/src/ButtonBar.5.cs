@@ -12,7 +12,7 @@ using Janus.Windows.Common.Layouts;
 
 namespace Janus.Windows.ButtonBar
 {
-	public partial class ButtonBar : Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	public partial class ButtonBar : Control, IButtonBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 		private void a(Graphics graphics, ButtonBarGroup group)
 		{
@@ -873,7 +873,7 @@ namespace Janus.Windows.ButtonBar
 
 		[TypeConverter(typeof(FlagsEnumConverter))]
 		[Description("Gets or sets a value specifying which area of a ButtonBar control needs to be drawn manually.")]
-		[Editor(typeof(JNSB), typeof(UITypeEditor))]
+		[Editor(typeof(FlagsEnumEditor), typeof(UITypeEditor))]
 		[DefaultValue(OwnerDrawnArea.None)]
 		public OwnerDrawnArea OwnerDrawnArea
 		{
@@ -881,7 +881,7 @@ namespace Janus.Windows.ButtonBar
 			set { hn = value; }
 		}
 
-		[Editor(typeof(JNSB), typeof(UITypeEditor))]
+		[Editor(typeof(FlagsEnumEditor), typeof(UITypeEditor))]
 		[TypeConverter(typeof(FlagsEnumConverter))]
 		[DefaultValue(ThemedArea.All)]
 		[Description("Gets or sets a value specifying which parts of the ButtonBar will be drawn using Windows XP Visual Styles.")]
@@ -1070,12 +1070,12 @@ namespace Janus.Windows.ButtonBar
 					it.i(value);
 					if (fr != null)
 					{
-						fr.qo.i(value);
+						fr.SetBorderColor(value);
 						fr.Invalidate();
 					}
 					if (fo != null)
 					{
-						fo.qo.i(value);
+						fo.SetBorderColor(value);
 						fo.Invalidate();
 					}
 					Invalidate(ClientRectangle);

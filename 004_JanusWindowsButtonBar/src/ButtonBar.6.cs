@@ -8,14 +8,13 @@ using Janus.Windows.ButtonBar.Design;
 using Janus.Windows.Common.Layouts;
 using Janus.Windows.ButtonBar.Internal;
 using Janus.Windows.Common;
-using Janus.Windows.ButtonBar.Layouts;
 using System.Globalization;
 namespace Janus.Windows.ButtonBar
 {
 	/// <summary>
 	/// The ButtonBar control is a rich and flexible control for displaying navigation buttons.
 	/// </summary>
-	public partial class ButtonBar : Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	public partial class ButtonBar : Control, IButtonBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 		/// <summary>
 		/// Scrolls the ButtonBar of groups so that the item is visible, and if necessary changes the currently selected group.
@@ -293,7 +292,7 @@ namespace Janus.Windows.ButtonBar
 
 			// Theme support is re-evaluated on every paint, so a system theme change takes effect
 			// at the next repaint.
-			if (themedAreas != 0 && JNSI.IsThemeSupported(this.VisualStyle == VisualStyle.Office2003))
+			if (themedAreas != 0 && ThemePainter.AreThemesActive(this.VisualStyle == VisualStyle.Office2003))
 				SetEnableThemes(true);
 			else
 				SetEnableThemes(false);
@@ -301,7 +300,7 @@ namespace Janus.Windows.ButtonBar
 			// The theme helper is created lazily from the first four images of ofReferenceTable.
 			// The same creation is repeated wherever it is first needed.
 			if (jsi == null && enableThemes) 
-				jsi = new JNSI(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
+				jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
 					ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
 				
 			imgLocation = Point.Empty;
@@ -492,7 +491,7 @@ namespace Janus.Windows.ButtonBar
 		#endregion
 
 		#region Internal methods
-		internal void DrawButtonBarArea(DrawButtonBarAreaEventArgs e)
+		internal void RaiseDrawButtonBarArea(DrawButtonBarAreaEventArgs e)
 		{
 			OnDrawButtonBarArea(e);
 		}
@@ -897,7 +896,7 @@ namespace Janus.Windows.ButtonBar
 			if (IsThemed(ThemedArea.Groups) == true) 
 			{
 				if (jsi == null) {
-					jsi = new JNSI(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
+					jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
 						ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
 				}
 
@@ -1031,7 +1030,7 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				if (jsi == null) {
-					jsi = new JNSI(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
+					jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
 						ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
 				}
 				VisualStyle vsStyleBackground = VisualStyleInternal(ThemedArea.Background);

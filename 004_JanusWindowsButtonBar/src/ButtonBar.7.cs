@@ -13,7 +13,7 @@ namespace Janus.Windows.ButtonBar
 	/// <summary>
 	/// Represents a Office 2003 style control.
 	/// </summary>
-	public partial class ButtonBar : System.Windows.Forms.Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	public partial class ButtonBar : System.Windows.Forms.Control, IButtonBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 		#region Events
 
@@ -765,7 +765,7 @@ namespace Janus.Windows.ButtonBar
 				// iu is created once, from the first four images of fp, and reused by the border
 				// and item painting.
 				if (iu == null)
-					iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+					iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
 				float Angle = 0f;
 				if (il == ButtonBarOrientation.Horizontal)
 					Angle = 90f;
@@ -805,7 +805,7 @@ namespace Janus.Windows.ButtonBar
 			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (iu == null)
-					iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+					iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
 				// For a themed border nothing is drawn yet. The content area shrinks by 1 px per
 				// side, e.g. 200x400 at (0,0) becomes 198x398 at (1,1).
 				rec.Inflate(-1, -1);
@@ -1168,7 +1168,7 @@ namespace Janus.Windows.ButtonBar
 					if (itemFocused || itemSelected)
 					{
 						if (iu == null)
-							iu = new JNSI(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+							iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
 						iu.a(grfx, imageRectangle, itemFocused, itemSelected);
 					}
 				}

@@ -18,7 +18,7 @@ namespace Janus.Windows.ButtonBar
 	[DefaultProperty("Groups")]
 	[DefaultEvent("ItemClick")]
 	[LicenseProvider(typeof(ButtonBarLicenseProvider))]
-	public partial class ButtonBar : Control, JNSK, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
+	public partial class ButtonBar : Control, IButtonBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
 
 		#region Private Variables
@@ -58,7 +58,7 @@ namespace Janus.Windows.ButtonBar
 		internal ButtonBarItem selectedItem;
 		internal ButtonBarGroup focusedGroup;
 		private BorderStyle borderStyle;
-		private JNSI scrollHelper;
+		private ThemePainter scrollHelper;
 		private Point mouseDownPoint;
 		private ButtonBarFormatStyle groupsFormatStyle;
 		private ButtonBarFormatStyle itemsFormatStyle;
@@ -266,10 +266,10 @@ namespace Janus.Windows.ButtonBar
         {
             if (this.initializing)
             {
-                this.currentLayout = this.layouts.ry();
+                this.currentLayout = this.layouts.GetCurrentLayout();
                 if (this.currentLayout != null)
                 {
-                    this.currentLayout.a(this);
+                    this.currentLayout.BindTo(this);
                 }
                 // initializing is cleared only after LayoutLoad, so handlers still see
                 // IsInitializing as true.
@@ -587,7 +587,7 @@ namespace Janus.Windows.ButtonBar
                 {
                     throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᓕᓊᓢᓘᓞᓝᓜᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒉᓘᓏᒉᓝᓑᓎᒉᓌᓘᓗᓝᓛᓘᓕ"));
                 }
-                if ((value != null) && !value.a())
+                if ((value != null) && !value.IsResolvable)
                 {
                     throw new InvalidOperationException(global::b.a("ᒲᓗᓌᓛᓎᓖᓎᓗᓝᓊᓕᒉᓕᓊᓢᓘᓞᓝᓜᒉᓌᓊᓗᒉᓋᓎᒉᓕᓘᓊᓍᓎᓍᒉᓘᓗᓕᓢᒉᓠᓑᓎᓗᒉᓝᓑᓎᓢᒉᓊᓛᓎᒉᓌᓘᓗᓝᓊᓒᓗᓎᓍᒉᓒᓗᒉᓝᓑᓎᒉᓕᓊᓢᓘᓞᓝᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒉᓘᓏᒉᓊᒉᓜᓝᓊᓗᓍᓊᓕᓘᓗᓎᒉᓕᓊᓢᓘᓞᓝᒗ"));
                 }
@@ -604,13 +604,13 @@ namespace Janus.Windows.ButtonBar
                         // attached, so at most one layout is bound to this control at a time.
                         if (this.currentLayout != null)
                         {
-                            this.currentLayout.a(null);
-                            this.currentLayout.ns = false;
+                            this.currentLayout.BindTo(null);
+                            this.currentLayout.isCurrentLayout = false;
                         }
                         this.currentLayout = value;
                         if (this.currentLayout != null)
                         {
-                            this.currentLayout.a(this);
+                            this.currentLayout.BindTo(this);
                         }
                         // While initializing, the layout is only recorded and attached. EndInit
                         // does not call ApplyCurrentLayout, so nothing here applies it.
@@ -631,7 +631,7 @@ namespace Janus.Windows.ButtonBar
             ButtonBarLayout layout = null;
             if (this.currentLayout != null)
             {
-                layout = this.currentLayout.ru();
+                layout = this.currentLayout.GetResolvedLayout();
             }
             // A null layout, or one whose string matches this value, goes through b with a fresh
             // reader rather than the stored-key path. That branch calls neither Update nor
@@ -673,13 +673,13 @@ namespace Janus.Windows.ButtonBar
 			{
 				throw new ArgumentNullException();
 			}
-			if (!layout.a())
+			if (!layout.IsResolvable)
 			{
 				throw new InvalidOperationException(global::b.a("ᒲᓗᓌᓛᓎᓖᓎᓗᓝᓊᓕᒉᓕᓊᓢᓘᓞᓝᓜᒉᓌᓊᓗᒉᓋᓎᒉᓕᓘᓊᓍᓎᓍᒉᓘᓗᓕᓢᒉᓠᓑᓎᓗᒉᓝᓑᓎᓢᒉᓊᓛᓎᒉᓌᓘᓗᓝᓊᓒᓗᓎᓍᒉᓒᓗᒉᓝᓑᓎᒉᓕᓊᓢᓘᓞᓝᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒉᓘᓏᒉᓊᒉᓜᓝᓊᓗᓍᓊᓕᓘᓗᓎᒉᓕᓊᓢᓘᓞᓝᒗ"));
 			}
             // Unlike assigning CurrentLayout, this neither changes CurrentLayout nor raises
             // LayoutLoad or CurrentLayoutChanged, and it does not call Update.
-            layout = layout.ru();
+            layout = layout.GetResolvedLayout();
             JanusLayoutReader reader = JanusLayoutReader.FromLayout(layout);
             PropertyValue value = reader[global::b.a("ᒫᓞᓝᓝᓘᓗᒫᓊᓛ")];
             if (value != null)

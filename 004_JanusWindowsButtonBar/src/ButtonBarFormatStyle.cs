@@ -15,7 +15,7 @@ namespace Janus.Windows.ButtonBar
 	[TypeConverter(typeof(ExpandableObjectConverter)), LocalizableAttribute(true)]
 	public class ButtonBarFormatStyle : IJanusXmlLayoutsSupport, IJanusFormatStyle
 	{		
-		internal JNSK owner;
+		internal IButtonBarOwner owner;
 		// Style Attributes
 		PredefinedStyle predefinedStyle;
 		bool notifyOwner = true;
@@ -195,7 +195,7 @@ namespace Janus.Windows.ButtonBar
 		/// Used when the style belongs to a control. The owner is what lets property changes
 		/// repaint and relayout it.
 		/// </summary>
-		internal ButtonBarFormatStyle(JNSK owner, PredefinedStyle predefinedStyle)
+		internal ButtonBarFormatStyle(IButtonBarOwner owner, PredefinedStyle predefinedStyle)
 		{
 			this.owner = owner;
 			this.predefinedStyle = predefinedStyle;

@@ -16,7 +16,7 @@ namespace Janus.Windows.ButtonBar
 	/// </summary>
 	[DefaultProperty("Text")]
 	[TypeConverter(typeof(ButtonBarGroupConverter))]
-	public class ButtonBarGroup : JNSK, IJanusXmlLayoutsSupport
+	public class ButtonBarGroup : IButtonBarOwner, IJanusXmlLayoutsSupport
 	{
 		#region Colecciones y campos
 		internal ButtonBarGroupCollection groupCollection;

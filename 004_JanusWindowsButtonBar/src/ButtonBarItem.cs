@@ -14,7 +14,7 @@ namespace Janus.Windows.ButtonBar
 	/// Represents an item in a <see cref="ButtonBar"/> control.
 	/// </summary>
 	[DefaultProperty("Text"), TypeConverter(typeof(ButtonBarItemConverter))]
-	public class ButtonBarItem : JNSK, IJanusXmlLayoutsSupport
+	public class ButtonBarItem : IButtonBarOwner, IJanusXmlLayoutsSupport
 	{
         /// <summary>
         /// Represents the collection that this item belongs to.

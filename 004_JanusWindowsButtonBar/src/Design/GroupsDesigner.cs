@@ -70,7 +70,7 @@ namespace Janus.Windows.ButtonBar.Design
         private System.Windows.Forms.TabPage propertiesTabPage;
         private System.Windows.Forms.TabPage classicIntefaceTabPage;
 		private System.Windows.Forms.Button okButton;
-		private JNSC _currentPanel;
+		private IButtonBarEditorPage _currentPanel;
 		private System.Windows.Forms.TabPage previousTab = null;
         private Label label1;
 		#region Private methods
@@ -1034,7 +1034,7 @@ namespace Janus.Windows.ButtonBar.Design
 		/// The previous panel is unhooked and disposed before the new one is docked into the
 		/// selected tab and given the ButtonBar.
 		/// </summary>
-		private JNSC CurrentPanel
+		private IButtonBarEditorPage CurrentPanel
 		{
 			get { return _currentPanel; }
 			set
@@ -1053,7 +1053,7 @@ namespace Janus.Windows.ButtonBar.Design
 						_currentPanel.Dock = DockStyle.Fill;
 						_currentPanel.ButtonBar = _buttonBar;
 						_currentPanel.SelectTab += new EventHandler(GotoProperties);
-						mainTab.SelectedTab.Controls.Add(_currentPanel);
+						mainTab.SelectedTab.Controls.Add((Control)_currentPanel);
 					}
 				}
 			}

@@ -9,7 +9,7 @@ namespace Janus.Windows.ButtonBar.Design
   using Janus.Windows.ButtonBar.Internal;
   using System.Xml.Serialization;
 
-  internal class JNSF : UserControl, JNSC
+  internal class JNSF : UserControl, IButtonBarEditorPage
   {
     #region  Designer-Generated Code 
     private ImageList imageList;
@@ -199,7 +199,7 @@ namespace Janus.Windows.ButtonBar.Design
     }
     #endregion
     private ButtonBar buttonBar;
-    ButtonBar JNSC.ButtonBar
+    ButtonBar IButtonBarEditorPage.ButtonBar
     {
       get
       {
@@ -214,7 +214,7 @@ namespace Janus.Windows.ButtonBar.Design
         }
       }
     }
-    bool JNSC.CommitChanges()
+    bool IButtonBarEditorPage.CommitChanges()
     {
       return true;
     }
@@ -261,7 +261,7 @@ namespace Janus.Windows.ButtonBar.Design
       TreeNode node;
       // A layout with no owning collection is the unsaved live state. It is labelled as the root,
       // and the grid, delete and apply code all treat it specially.
-      if (layout.a() == null)
+      if (layout.ParentCollection == null)
       {
         text = "<ROOT>";
       }
@@ -269,7 +269,7 @@ namespace Janus.Windows.ButtonBar.Design
       {
         // The label is the index within the owning collection plus the key. For example, the third
         // layout keyed "Big" shows as "2- Big".
-        text = layout.a().IndexOf(layout) + "-" + " " + layout.Key;
+        text = layout.ParentCollection.IndexOf(layout) + "-" + " " + layout.Key;
       }
 
       node = new TreeNode(text, 2, 2);
@@ -292,9 +292,9 @@ namespace Janus.Windows.ButtonBar.Design
       {
         TreeNode node = layoutTree.SelectedNode;
         ButtonBarLayout layout = (ButtonBarLayout)node.Tag;
-        if (layout.a() != null)
+        if (layout.ParentCollection != null)
         {
-          layout.a().Remove(layout);
+          layout.ParentCollection.Remove(layout);
         }
         this.RefreshTree();
         this.UpdateButtons();
@@ -364,16 +364,16 @@ namespace Janus.Windows.ButtonBar.Design
           // When "Copy of X" is taken, a number is appended: "Copy of X1", then "Copy of X2", and
           // so on until one is free. Copying the root node dereferences a null collection, and the
           // catch block reports that error in a message box.
-          if (layout.a().Contains(copy.Key))
+          if (layout.ParentCollection.Contains(copy.Key))
           {
             int number = 1;
-            while (layout.a().Contains(copy.Key + number))
+            while (layout.ParentCollection.Contains(copy.Key + number))
             {
               number++;
             }
             copy.Key = copy.Key + number;
           }
-          layout.a().Add(copy);
+          layout.ParentCollection.Add(copy);
           this.buttonBar.CurrentLayout = copy;
           this.RefreshTree();
         }
@@ -395,7 +395,7 @@ namespace Janus.Windows.ButtonBar.Design
         if (node != null)
         {
           ButtonBarLayout layout = (ButtonBarLayout)node.Tag;
-          if (layout.a() == null)
+          if (layout.ParentCollection == null)
           {
             OnSelectTab(EventArgs.Empty);
           }
@@ -471,7 +471,7 @@ namespace Janus.Windows.ButtonBar.Design
     }
 
     private static object SelectTabEvent = new object();
-    event EventHandler JNSC.SelectTab
+    event EventHandler IButtonBarEditorPage.SelectTab
     {
       add
       {
@@ -497,7 +497,7 @@ namespace Janus.Windows.ButtonBar.Design
     /// </summary>
     private void LayoutTree_AfterSelect(object sender, TreeViewEventArgs e)
     {
-      if (layoutTree.SelectedNode == null || ((ButtonBarLayout)layoutTree.SelectedNode.Tag).a() == null)
+      if (layoutTree.SelectedNode == null || ((ButtonBarLayout)layoutTree.SelectedNode.Tag).ParentCollection == null)
       {
         propertyGrid.SelectedObject = null;
       }
@@ -513,7 +513,7 @@ namespace Janus.Windows.ButtonBar.Design
       this.copyButton.Enabled = hasSelection;
       this.useLayoutButton.Enabled = hasSelection;
       // The root cannot be deleted because it belongs to no collection.
-      this.deleteButton.Enabled = (hasSelection && ((ButtonBarLayout)layoutTree.SelectedNode.Tag).a() != null);
+      this.deleteButton.Enabled = (hasSelection && ((ButtonBarLayout)layoutTree.SelectedNode.Tag).ParentCollection != null);
       this.newChildButton.Enabled = hasSelection;
 
     }
