@@ -20,9 +20,9 @@ namespace Janus.Windows.ButtonBar
 
 		private void LoadLayout(JanusLayoutReader reader)
 		{
-			// Most values below go straight into backing fields without running property setters.
+			// Most values below headerGroupVisible straight into backing fields without running property setters.
 			// The single ApplyChanges(true) at the end brings the display up to date. BackColor,
-			// VisualStyle, BackgroundImage, Font and ScrollLocation go through their properties.
+			// VisualStyle, BackgroundImage, Font and ScrollLocation headerGroupVisible through their properties.
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBackColor",typeof(Color),SystemColors.Control);
 
 			this.groupBackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarGroupBackColor",typeof(Color),SystemColors.Window);

@@ -178,14 +178,14 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return this.gi;
+				return this.smallImageList;
 			}
 			set
 			{
 				// The layout is refreshed only when a different list is assigned.
-				if( this.gi != value )
+				if( this.smallImageList != value )
 				{
-					this.gi = value;
+					this.smallImageList = value;
 					RefreshLayout( false );
 				}
 			}
@@ -200,15 +200,15 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return this.gj;
+				return this.scrollLocation;
 			}
 			set
 			{
-				if( this.gj != value )
+				if( this.scrollLocation != value )
 				{
 					// fr and fo get the same reset, with the new location, before the layout pass
 					// runs.
-					this.gj = value;
+					this.scrollLocation = value;
 					this.fr.SetMode( true );
 					this.fr.Bounds = Rectangle.Empty;
 					this.fr.ScrollLocation = value;
@@ -229,13 +229,13 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return this.gk;
+				return this.largeImageList;
 			}
 			set
 			{
-				if( this.gk != value )
+				if( this.largeImageList != value )
 				{
-					this.gk = value;
+					this.largeImageList = value;
 					RefreshLayout( false );
 				}
 			}
@@ -253,14 +253,14 @@ namespace Janus.Windows.ButtonBar
 				return group.Icon.Size;
 			else if( group.Image != null )
 				return group.Image.Size;
-			else if( this.gi != null )
-				return this.gi.ImageSize;
+			else if( this.smallImageList != null )
+				return this.smallImageList.ImageSize;
 			else
 				return new Size( 16, 16 );
 		}
 
 		/// <summary>
-		/// Large icons use ir, Icon, Image, gk, then 32x32. Every other view uses the small-icon
+		/// Large icons use ir, Icon, Image, largeImageList, then 32x32. Every other view uses the small-icon
 		/// chain.
 		/// </summary>
 		private Size GetItemImageSize( ButtonBarItem item )
@@ -273,8 +273,8 @@ namespace Janus.Windows.ButtonBar
 					return item.Icon.Size;
 				else if( item.Image != null )
 					return item.Image.Size;
-				else if( this.gk != null )
-					return this.gk.ImageSize;
+				else if( this.largeImageList != null )
+					return this.largeImageList.ImageSize;
 				else
 					return new Size( 32, 32 );
 			}
@@ -286,8 +286,8 @@ namespace Janus.Windows.ButtonBar
 					return item.Icon.Size;
 				else if( item.Image != null )
 					return item.Image.Size;
-				else if( this.gi != null )
-					return this.gi.ImageSize;
+				else if( this.smallImageList != null )
+					return this.smallImageList.ImageSize;
 				else
 					return new Size( 16, 16 );
 			}
@@ -398,7 +398,7 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				// Items before hx go leftward from hx's caption box. Their caption boxes are not
+				// Items before hx headerGroupVisible leftward from hx's caption box. Their caption boxes are not
 				// measured and run down to gn.Bottom.
 				if( this.hx.Index > 0 )
 				{
@@ -567,10 +567,10 @@ namespace Janus.Windows.ButtonBar
 			}
 
 			int wid, hei;
-			if( this.gk != null )
+			if( this.largeImageList != null )
 			{
-				wid = this.gk.ImageSize.Width;
-				hei = this.gk.ImageSize.Height;
+				wid = this.largeImageList.ImageSize.Width;
+				hei = this.largeImageList.ImageSize.Height;
 			}
 			else
 			{
@@ -764,7 +764,7 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarFormatStyle f3, f4;
 			if( group.Items.Count > 0 && group.Visible )
 			{
-				if( ( group.View == ButtonBarView.LargeIcons ) && ( this.jk == SelectionArea.FullItem ) )
+				if( ( group.View == ButtonBarView.LargeIcons ) && ( this.selectionArea == SelectionArea.FullItem ) )
 				{
 					ArrangeGroupFullItemSelection( g, group, backStyle );
 					return;
@@ -862,10 +862,10 @@ namespace Janus.Windows.ButtonBar
 				else if( group.View == ButtonBarView.LargeIcons )
 				{
 					int size2;
-					if( this.gk != null )
+					if( this.largeImageList != null )
 					{
-						hei = this.gk.ImageSize.Width;
-						size2 = this.gk.ImageSize.Height;
+						hei = this.largeImageList.ImageSize.Width;
+						size2 = this.largeImageList.ImageSize.Height;
 					}
 					else
 					{
@@ -972,7 +972,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		/// <summary>
-		/// Walks hs from the end and stops at the first selected group, so only groups after it get
+		/// Walks groups from the end and stops at the first selected group, so only groups after it get
 		/// headers. With none selected, every group gets one. Headers stack leftward from gm.Right,
 		/// each as wide as its measured height.
 		/// </summary>
@@ -982,11 +982,11 @@ namespace Janus.Windows.ButtonBar
 			int posX = this.gm.Right;
 			int height = this.gm.Height;
 			int maxWidth;
-			int min = this.hs.Count - 1;
+			int min = this.groups.Count - 1;
 			// A hidden group gets an empty rectangle, and its container control is hidden.
 			while( min >= 0 )
 			{
-				ButtonBarGroup iter = this.hs[min];
+				ButtonBarGroup iter = this.groups[min];
 				if( iter.Selected )
 					break;
 				if( iter.Visible )
@@ -1028,18 +1028,18 @@ namespace Janus.Windows.ButtonBar
 		{
 			int curr_Bottom = this.gm.Bottom;
 			int height = 0;
-			int min = this.hs.Count - 1;
+			int min = this.groups.Count - 1;
 			while( min >= 0 )
 			{
-				ButtonBarGroup iter = this.hs[min];
+				ButtonBarGroup iter = this.groups[min];
 				if( iter.Selected )
 					break;
 				if( iter.Visible )
 				{
-					height = this.MeasureGroupHeight( g, this.hs[min], backStyle );
+					height = this.MeasureGroupHeight( g, this.groups[min], backStyle );
 					curr_Bottom -= height;
 					Rectangle rect1 = new Rectangle( this.gm.Left, curr_Bottom, this.gm.Width, height );
-					this.hs[min].ViewRectangle = rect1;
+					this.groups[min].ViewRectangle = rect1;
 					if( iter.Container )
 					{
 						gp = true;
@@ -1058,7 +1058,7 @@ namespace Janus.Windows.ButtonBar
                 {
 					if( iter.ContainerControl != null )
 						iter.ContainerControl.Visible = false;
-                    this.hs[min].ViewRectangle = Rectangle.Empty;
+                    this.groups[min].ViewRectangle = Rectangle.Empty;
                 }
 				min--;
 			}
@@ -1077,13 +1077,13 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return go;
+				return headerGroupVisible;
 			}
 			set
 			{
-				if( go != value )
+				if( headerGroupVisible != value )
 				{
-					go = value;
+					headerGroupVisible = value;
 					RefreshLayout( false );
 				}
 			}

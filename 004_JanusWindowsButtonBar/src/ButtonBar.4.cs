@@ -40,11 +40,11 @@ namespace Janus.Windows.ButtonBar
 			int barHeight = System.Windows.Forms.SystemInformation.HorizontalScrollBarHeight;
 
 			// Loop through groups and size them.
-			if (go && ig != null)
+			if (headerGroupVisible && ig != null)
 			{
 				int groupWidth;
 
-				foreach (ButtonBarGroup group in this.hs)
+				foreach (ButtonBarGroup group in this.groups)
 				{
 					if (group.Visible)
 					{
@@ -73,7 +73,7 @@ namespace Janus.Windows.ButtonBar
 						// Later groups are then placed by a(graphics, style). When the selected
 						// group is last there is no break, and gn is set after the loop from ig's
 						// bounds.
-						if (group.Selected && group.lk != (this.hs.Count - 1))
+						if (group.Selected && group.lk != (this.groups.Count - 1))
 						{
 							gn.X = group.Bounds.Right;
 							gn.Height = gm.Height;
@@ -100,11 +100,11 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				// Without go or without ig, every group gets empty bounds and gn takes all of gm.
+				// Without headerGroupVisible or without ig, every group gets empty bounds and gn takes all of gm.
 				// The scroll buttons are then placed and the method returns early.
 				gn = gm;
 
-				foreach (ButtonBarGroup group in this.hs)
+				foreach (ButtonBarGroup group in this.groups)
 				{
 					group.a(Rectangle.Empty);
 				}
@@ -115,7 +115,7 @@ namespace Janus.Windows.ButtonBar
 				// RightBottom puts both buttons on the top row at gn's edges, sized to the system
 				// scroll arrows. Otherwise both are inset 5 px from the sides and 6 px from the
 				// top. With gn.Right 200 and arrowWidth 17, fr.X is 178.
-				if (gj == ScrollLocation.RightBottom)
+				if (scrollLocation == ScrollLocation.RightBottom)
 				{
 					fo.Location = new Point(gn.Left, top);
 					fo.Size = new Size(arrowWidth, barHeight);
@@ -143,7 +143,7 @@ namespace Janus.Windows.ButtonBar
 
             // In RightBottom mode the selected header loses its own width from the top, and fo is
             // drawn there as a square. A 30 x 200 header becomes y + 30 with height 170.
-            if (gj == ScrollLocation.RightBottom)
+            if (scrollLocation == ScrollLocation.RightBottom)
             {
                 // Layout scroll buttons
                 Rectangle bounds = ig.Bounds;
@@ -187,12 +187,12 @@ namespace Janus.Windows.ButtonBar
 
                     fr.Location = new Point(nextGroup.Bounds.Left, gm.Top);
                     fr.Size = new Size(buttonSize, buttonSize);
-                    fr.a(style.a(hs[ig.lk + 1].FormatStyle));
+                    fr.a(style.a(groups[ig.lk + 1].FormatStyle));
                 }
             }
             else
             {
-                if (ig.lk == (this.hs.Count - 1))
+                if (ig.lk == (this.groups.Count - 1))
                 {
                     gn.X = ig.Bounds.Right;
                     gn.Width = gm.Width - gn.X;
@@ -249,16 +249,16 @@ namespace Janus.Windows.ButtonBar
 		}
 
         /// <summary>
-        /// Returns the first visible group after ig in hs, or ig itself when none follows. Callers
+        /// Returns the first visible group after ig in groups, or ig itself when none follows. Callers
         /// compare the result with ig to detect the last visible group.
         /// </summary>
         private ButtonBarGroup p()
         {
-            for (int i = ig.lk + 1; i < hs.Count; i++)
+            for (int i = ig.lk + 1; i < groups.Count; i++)
             {
-                if (hs[i].Visible)
+                if (groups[i].Visible)
                 {
-                    return hs[i];
+                    return groups[i];
                 }
             }
             if (ig != null)
@@ -275,16 +275,16 @@ namespace Janus.Windows.ButtonBar
 		{
 			for (int i = ig.lk - 1; i >= 0; i--)
 			{
-				if (hs[i].Visible)
+				if (groups[i].Visible)
 				{
-					return hs[i];
+					return groups[i];
 				}
 			}
 			return ig;
 		}
 
 		/// <summary>
-		/// Sets the border flags of fo and fr. Every border is drawn unless gj is RightBottom and
+		/// Sets the border flags of fo and fr. Every border is drawn unless scrollLocation is RightBottom and
 		/// the appearance is Flat or PopUp, or the scroll-button style is Office2003. In that case
 		/// each side is chosen from z(), the button positions and the group count.
 		/// </summary>
@@ -294,7 +294,7 @@ namespace Janus.Windows.ButtonBar
 
 			if (il == ButtonBarOrientation.Vertical)
 			{
-                if (gj == ScrollLocation.RightBottom)
+                if (scrollLocation == ScrollLocation.RightBottom)
                 {
                     if ((this.ih == GroupAppearance.Flat) || (this.ih == GroupAppearance.PopUp) ||
                         vs == VisualStyle.Office2003)
@@ -315,8 +315,8 @@ namespace Janus.Windows.ButtonBar
                             bf = bf | BorderFlags.Right;
                         }
 
-                        // Left border only when go is false or there are no groups.
-                        if ((go == false) || (hs.Count == 0))
+                        // Left border only when headerGroupVisible is false or there are no groups.
+                        if ((headerGroupVisible == false) || (groups.Count == 0))
                         {
                             bf = bf | BorderFlags.Left;
                         }
@@ -339,7 +339,7 @@ namespace Janus.Windows.ButtonBar
                             bf = bf | BorderFlags.Bottom;
                         }
 
-                        if ((this.go == false) || (this.hs.Count == 0))
+                        if ((this.headerGroupVisible == false) || (this.groups.Count == 0))
                         {
                             bf = bf | BorderFlags.Left;
                         }
@@ -370,7 +370,7 @@ namespace Janus.Windows.ButtonBar
 			}
             else
 			{
-				if (gj == ScrollLocation.RightBottom)
+				if (scrollLocation == ScrollLocation.RightBottom)
 				{
 					if ((this.ih == GroupAppearance.Flat) || (this.ih == GroupAppearance.PopUp) ||
 						vs == VisualStyle.Office2003)
@@ -454,11 +454,11 @@ namespace Janus.Windows.ButtonBar
 				int barWidth = System.Windows.Forms.SystemInformation.VerticalScrollBarWidth;
 
 				// Loop through groups and size them.
-				if (go && ig != null)
+				if (headerGroupVisible && ig != null)
 				{
 					int groupHeight;
 
-					foreach (ButtonBarGroup group in this.hs)
+					foreach (ButtonBarGroup group in this.groups)
 					{
 						if (group.Visible)
 						{
@@ -494,7 +494,7 @@ namespace Janus.Windows.ButtonBar
 
 							// Same rule as the horizontal loop: break after the selected group
 							// unless it is last, and leave later groups to b(graphics, baseStyle).
-							if (group.Selected && group.Index != (this.hs.Count - 1))
+							if (group.Selected && group.Index != (this.groups.Count - 1))
 							{
 								this.gn.X = this.gm.Left;
 								this.gn.Width = this.gm.Width;
@@ -524,7 +524,7 @@ namespace Janus.Windows.ButtonBar
                 else {
 
                     this.gn = this.gm;
-                    foreach (ButtonBarGroup group in this.hs)
+                    foreach (ButtonBarGroup group in this.groups)
                     {
                         group.a(Rectangle.Empty);
                     }
@@ -535,7 +535,7 @@ namespace Janus.Windows.ButtonBar
                     // RightBottom puts both buttons flush with gn's right edge, fo at the top and
                     // fr at the bottom. Otherwise they are inset 5 px from the right, fo 6 px down
                     // and fr 5 px up. With gn.Bottom 300 and arrowHeight 17, fr.Y is 278.
-                    if (gj == ScrollLocation.RightBottom)
+                    if (scrollLocation == ScrollLocation.RightBottom)
                     {
                         this.fo.Location = new Point(this.gn.Right - barWidth, this.gn.Top);
                         this.fo.Size = new Size(barWidth, arrowHeight);
@@ -569,7 +569,7 @@ namespace Janus.Windows.ButtonBar
 
                 // The header loses its own height from its width, and fo is drawn as a square at
                 // its right end. A 200 x 24 header becomes 176 wide, with fo at x 176.
-                if (gj == ScrollLocation.RightBottom)
+                if (scrollLocation == ScrollLocation.RightBottom)
                 {
                     // Layout scroll buttons
                     Rectangle bounds = ig.Bounds;
@@ -704,7 +704,7 @@ namespace Janus.Windows.ButtonBar
 		private ButtonBarGroup b(int x, int y)
 		{
 			// Determine group from location.
-			foreach (ButtonBarGroup group in hs)
+			foreach (ButtonBarGroup group in groups)
 			{
 				// Groups with empty bounds never contain a point, so hidden groups are never
 				// returned.
@@ -732,7 +732,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			}
 
-			if (id == DragMode.AutomaticNoMove)
+			if (dragAppearance == DragMode.AutomaticNoMove)
 			{
 				base.OnDragDrop(e);
 				return;
@@ -906,10 +906,10 @@ namespace Janus.Windows.ButtonBar
 						wasSelected = true;
 					}
 
-					hs.mj = false;		//dont raise events while removing and inserting the object
-					hs.Remove(ib);
-					hs.Insert(targetIndex, ib);
-					hs.mj = true;
+					groups.mj = false;		//dont raise events while removing and inserting the object
+					groups.Remove(ib);
+					groups.Insert(targetIndex, ib);
+					groups.mj = true;
 
 					if (wasSelected)
 					{
@@ -942,14 +942,14 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return gq;
+				return defaultGroupImageIndex;
 			}
 			set
 			{
 				// Assigning the same value does nothing. A change calls a(false).
-				if (gq != value)
+				if (defaultGroupImageIndex != value)
 				{
-					gq = value;
+					defaultGroupImageIndex = value;
 					this.a(false);
 				}
 			}
@@ -970,13 +970,13 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return gr;
+				return defaultItemSmallImageIndex;
 			}
 			set
 			{
-				if (gr != value)
+				if (defaultItemSmallImageIndex != value)
 				{
-					this.gr = value;
+					this.defaultItemSmallImageIndex = value;
 					this.a(false);
 				}
 			}
@@ -996,13 +996,13 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return gs;
+				return defaultItemLargeImageIndex;
 			}
 			set
 			{
-				if (gs != value)
+				if (defaultItemLargeImageIndex != value)
 				{
-					gs = value;
+					defaultItemLargeImageIndex = value;
 					this.a(false);
 				}
 			}
@@ -1016,38 +1016,38 @@ namespace Janus.Windows.ButtonBar
 		private int b(ButtonBarGroup group)
 		{
 			// Lookup order: disabled index when the group or control is disabled, focus index when
-			// lr is Focus or SelectedFocus, then ImageIndex, then gq. An index counts only if it
-			// is in 0..Count-1 of gi. With 4 images, ImageIndex 7 and gq 2, the result is 2. Any
+			// lr is Focus or SelectedFocus, then ImageIndex, then defaultGroupImageIndex. An index counts only if it
+			// is in 0..Count-1 of smallImageList. With 4 images, ImageIndex 7 and defaultGroupImageIndex 2, the result is 2. Any
 			// exception gives -1.
 			if (group.Image == null && group.Icon == null)
 			{
 				try
 				{
-					if (this.gi != null)
+					if (this.smallImageList != null)
 					{
 						if (!group.Enabled || !this.Enabled)
 						{
-							if (group.DisabledImageIndex >= 0 && group.DisabledImageIndex < this.gi.Images.Count)
+							if (group.DisabledImageIndex >= 0 && group.DisabledImageIndex < this.smallImageList.Images.Count)
 							{
 								return group.DisabledImageIndex;
 							}
 						}
 						else if (group.lr == ItemState.Focus || group.lr == ItemState.SelectedFocus)
 						{
-							if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.gi.Images.Count)
+							if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.smallImageList.Images.Count)
 							{
 								return group.FocusImageIndex;
 							}
 						}
 						// Also reached when the disabled or focus index is out of range, so those
 						// states fall back to the normal image.
-						if (group.ImageIndex >= 0 && group.ImageIndex < this.gi.Images.Count)
+						if (group.ImageIndex >= 0 && group.ImageIndex < this.smallImageList.Images.Count)
 						{
 							return group.ImageIndex;
 						}
-						if (gq >= 0 && gq < this.gi.Images.Count)
+						if (defaultGroupImageIndex >= 0 && defaultGroupImageIndex < this.smallImageList.Images.Count)
 						{
-							return gq;
+							return defaultGroupImageIndex;
 						}
 					}
 				}
@@ -1069,29 +1069,29 @@ namespace Janus.Windows.ButtonBar
 			}
 			try
 			{
-				if (this.gi != null)
+				if (this.smallImageList != null)
 				{
 					if (!group.Enabled || !this.Enabled)
 					{
-						if (group.DisabledImageIndex >= 0 && group.DisabledImageIndex < this.gi.Images.Count)
+						if (group.DisabledImageIndex >= 0 && group.DisabledImageIndex < this.smallImageList.Images.Count)
 						{
-							return this.gi.Images[group.DisabledImageIndex];
+							return this.smallImageList.Images[group.DisabledImageIndex];
 						}
 					}
 					else if (group.lr == ItemState.Focus || group.lr == ItemState.SelectedFocus)
 					{
-						if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.gi.Images.Count)
+						if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.smallImageList.Images.Count)
 						{
-							return this.gi.Images[group.FocusImageIndex];
+							return this.smallImageList.Images[group.FocusImageIndex];
 						}
 					}
-					if (group.ImageIndex >= 0 && group.ImageIndex < this.gi.Images.Count)
+					if (group.ImageIndex >= 0 && group.ImageIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[group.ImageIndex];
+						return this.smallImageList.Images[group.ImageIndex];
 					}
-					if (gq >= 0 && gq < this.gi.Images.Count)
+					if (defaultGroupImageIndex >= 0 && defaultGroupImageIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[gq];
+						return this.smallImageList.Images[defaultGroupImageIndex];
 					}
 				}
 			}
@@ -1110,15 +1110,15 @@ namespace Janus.Windows.ButtonBar
 				try
 				{
 					// The item counts as disabled when it, the control or ig is disabled.
-					// LargeIcons reads gk with the large indexes and gs as default; other views
-					// read gi with the small indexes and gr.
+					// LargeIcons reads largeImageList with the large indexes and defaultItemLargeImageIndex as default; other views
+					// read smallImageList with the small indexes and defaultItemSmallImageIndex.
 					if (!item.Enabled || !this.Enabled || !this.ig.Enabled)
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons && this.gk != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.gk.Images.Count)
+						if (this.ig.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
 						{
 							return item.LargeImageDisabledIndex;
 						}
-						else if (this.ig.View == ButtonBarView.SmallIcons && this.gi != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.gi.Images.Count)
+						else if (this.ig.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
 						{
 							return item.SmallImageDisabledIndex;
 						}
@@ -1127,12 +1127,12 @@ namespace Janus.Windows.ButtonBar
 					{
 						if (this.ig.View == ButtonBarView.LargeIcons)
 						{
-							if (this.gk != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.gk.Images.Count)
+							if (this.largeImageList != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.largeImageList.Images.Count)
 							{
 								return item.LargeImageFocusIndex;
 							}
 						}
-						else if (this.gi != null && item.SmallImageFocusIndex >= 0 && item.SmallImageFocusIndex < this.gi.Images.Count)
+						else if (this.smallImageList != null && item.SmallImageFocusIndex >= 0 && item.SmallImageFocusIndex < this.smallImageList.Images.Count)
 						{
 							return item.SmallImageFocusIndex;
 						}
@@ -1140,27 +1140,27 @@ namespace Janus.Windows.ButtonBar
 
 					if (this.ig.View == ButtonBarView.LargeIcons)
 					{
-						if (this.gk != null)
+						if (this.largeImageList != null)
 						{
-							if (item.LargeImageIndex >= 0 && item.LargeImageIndex < this.gk.Images.Count)
+							if (item.LargeImageIndex >= 0 && item.LargeImageIndex < this.largeImageList.Images.Count)
 							{
 								return item.LargeImageIndex;
 							}
-							if (this.gs >= 0 && this.gs < this.gk.Images.Count)
+							if (this.defaultItemLargeImageIndex >= 0 && this.defaultItemLargeImageIndex < this.largeImageList.Images.Count)
 							{
-								return this.gs;
+								return this.defaultItemLargeImageIndex;
 							}
 						}
 					}
-					else if (this.gi != null)
+					else if (this.smallImageList != null)
 					{
-						if (item.SmallImageIndex >= 0 && item.SmallImageIndex < this.gi.Images.Count)
+						if (item.SmallImageIndex >= 0 && item.SmallImageIndex < this.smallImageList.Images.Count)
 						{
 							return item.SmallImageIndex;
 						}
-						if (this.gr >= 0 && this.gr < this.gi.Images.Count)
+						if (this.defaultItemSmallImageIndex >= 0 && this.defaultItemSmallImageIndex < this.smallImageList.Images.Count)
 						{
-							return gr;
+							return defaultItemSmallImageIndex;
 						}
 					}
 
@@ -1184,53 +1184,53 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (!item.Enabled || !this.Enabled || !this.ig.Enabled)
 				{
-					if (this.ig.View == ButtonBarView.LargeIcons && this.gk != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.gk.Images.Count)
+					if (this.ig.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
 					{
-						return this.gk.Images[item.LargeImageDisabledIndex];
+						return this.largeImageList.Images[item.LargeImageDisabledIndex];
 					}
-					else if (this.ig.View == ButtonBarView.SmallIcons && this.gi != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.gi.Images.Count)
+					else if (this.ig.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[item.SmallImageDisabledIndex];
+						return this.smallImageList.Images[item.SmallImageDisabledIndex];
 					}
 				}
 				else if (item.nk == ItemState.Focus || item.nk == ItemState.SelectedFocus)
 				{
 					if (this.ig.View == ButtonBarView.LargeIcons)
 					{
-						if (this.gk != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.gk.Images.Count)
+						if (this.largeImageList != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.largeImageList.Images.Count)
 						{
-							return this.gk.Images[item.LargeImageFocusIndex];
+							return this.largeImageList.Images[item.LargeImageFocusIndex];
 						}
 					}
-					else if (this.gi != null && item.SmallImageFocusIndex >= 0 && item.SmallImageFocusIndex < this.gi.Images.Count)
+					else if (this.smallImageList != null && item.SmallImageFocusIndex >= 0 && item.SmallImageFocusIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[item.SmallImageFocusIndex];
+						return this.smallImageList.Images[item.SmallImageFocusIndex];
 					}
 				}
 
 				if (this.ig.View == ButtonBarView.LargeIcons)
 				{
-					if (this.gk != null)
+					if (this.largeImageList != null)
 					{
-						if (item.LargeImageIndex >= 0 && item.LargeImageIndex < this.gk.Images.Count)
+						if (item.LargeImageIndex >= 0 && item.LargeImageIndex < this.largeImageList.Images.Count)
 						{
-							return this.gk.Images[item.LargeImageIndex];
+							return this.largeImageList.Images[item.LargeImageIndex];
 						}
-						if (this.gs >= 0 && this.gs < this.gk.Images.Count)
+						if (this.defaultItemLargeImageIndex >= 0 && this.defaultItemLargeImageIndex < this.largeImageList.Images.Count)
 						{
-							return this.gk.Images[this.gs];
+							return this.largeImageList.Images[this.defaultItemLargeImageIndex];
 						}
 					}
 				}
-				else if (this.gi != null)
+				else if (this.smallImageList != null)
 				{
-					if (item.SmallImageIndex >= 0 && item.SmallImageIndex < this.gi.Images.Count)
+					if (item.SmallImageIndex >= 0 && item.SmallImageIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[item.SmallImageIndex];
+						return this.smallImageList.Images[item.SmallImageIndex];
 					}
-					if (this.gr >= 0 && this.gr < this.gi.Images.Count)
+					if (this.defaultItemSmallImageIndex >= 0 && this.defaultItemSmallImageIndex < this.smallImageList.Images.Count)
 					{
-						return this.gi.Images[this.gr];
+						return this.smallImageList.Images[this.defaultItemSmallImageIndex];
 					}
 				}
 			}
@@ -1253,13 +1253,13 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return gt;
+				return customDropLineColor;
 			}
 			set
 			{
-				if (gt != value)
+				if (customDropLineColor != value)
 				{
-					gt = value;
+					customDropLineColor = value;
 				}
 			}
 		}
@@ -1279,7 +1279,7 @@ namespace Janus.Windows.ButtonBar
 		public bool ShouldSerializeDropLineColor()
 		{
 			// Red is the default here and in ResetDropLineColor, so both must change together.
-			return !gt.Equals(System.Drawing.Color.Red);
+			return !customDropLineColor.Equals(System.Drawing.Color.Red);
 		}
 
 		#endregion

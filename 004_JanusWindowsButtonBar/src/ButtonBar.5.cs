@@ -27,7 +27,7 @@ namespace Janus.Windows.ButtonBar
 			// The previously highlighted group is un-highlighted before the new one is drawn.
 			if (gy != -1)
 			{
-				Rectangle bounds = hs[gy].Bounds;
+				Rectangle bounds = groups[gy].Bounds;
 				if (!a(ThemedArea.Groups))
 					this.a(graphics, bounds);
 				else
@@ -109,8 +109,8 @@ namespace Janus.Windows.ButtonBar
 			ha = true;
 			ib = null;
 			hw = null;
-			if (ic != null && !gg)
-				ic.nk = ItemState.Normal;
+			if (selectedItem != null && !gg)
+				selectedItem.nk = ItemState.Normal;
 			Invalidate();
 		}
 
@@ -141,7 +141,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnDragLeave(EventArgs e)
 		{
 			base.OnDragLeave(e);
-			if (id == DragMode.AutomaticNoMove || hd)
+			if (dragAppearance == DragMode.AutomaticNoMove || hd)
 				return;
 			if (gu != -1)
 			{
@@ -210,7 +210,7 @@ namespace Janus.Windows.ButtonBar
 
 		private void d(int x, int y)
 		{
-			if (id == DragMode.AutomaticNoMove || hd)
+			if (dragAppearance == DragMode.AutomaticNoMove || hd)
 				return;
 			Point point = new Point(x, y);
 			if (!gn.Contains(point))
@@ -228,7 +228,7 @@ namespace Janus.Windows.ButtonBar
 				ButtonBarGroup targetGroup = this.b(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
 				this.a(graphics, (ButtonBarItem)null);
-				if (hw != null && id == DragMode.Automatic)
+				if (hw != null && dragAppearance == DragMode.Automatic)
 				{
 					if (!Object.ReferenceEquals(targetGroup, ig) && targetGroup != null)
 					{
@@ -325,7 +325,7 @@ namespace Janus.Windows.ButtonBar
 				if (targetItem != null && !Object.ReferenceEquals(targetItem, hw))
 				{
 					int bottom = targetItem.b().Bottom;
-					if (ig.View == ButtonBarView.SmallIcons || jk == SelectionArea.FullItem)
+					if (ig.View == ButtonBarView.SmallIcons || selectionArea == SelectionArea.FullItem)
 						bottom = targetItem.c().Bottom;
 					if (gf == DragStyle.InvertedRect)
 					{
@@ -430,7 +430,7 @@ namespace Janus.Windows.ButtonBar
 			// exception is when it is the selected item and gg keeps it shown as selected.
 			if (e.Action != DragAction.Continue && hw != null)
 			{
-				if (!Object.ReferenceEquals(hw, ic) || !gg)
+				if (!Object.ReferenceEquals(hw, selectedItem) || !gg)
 					hw.nk = ItemState.Normal;
 				hl = null;
 				return;
@@ -484,7 +484,7 @@ namespace Janus.Windows.ButtonBar
 			// old ToolTip is disposed each time and a new one is built.
 			if (form == null || form.ContainsFocus)
 			{
-				if (hg)
+				if (showToolTips)
 				{
 					if (hc != null)
 					{
@@ -520,8 +520,8 @@ namespace Janus.Windows.ButtonBar
 		[Description("Indicates whether a ToolTip is shown when the mouse passes over a group or item.")]
 		public Boolean ShowToolTips
 		{
-			get { return hg; }
-			set { hg = value; }
+			get { return showToolTips; }
+			set { showToolTips = value; }
 		}
 
 		private void a(Cursor cursor)
@@ -549,7 +549,7 @@ namespace Janus.Windows.ButtonBar
 			base.OnMouseMove(e);
 			// Dragging needs the left button, a press recorded in hm, and a DragMode other than
 			// Manual.
-			if (e.Button == MouseButtons.Left && hm != Point.Empty && id != DragMode.Manual)
+			if (e.Button == MouseButtons.Left && hm != Point.Empty && dragAppearance != DragMode.Manual)
 			{
 				Point cursorPosition = System.Windows.Forms.Cursor.Position;
 				if (this.e(cursorPosition.X, cursorPosition.Y))
@@ -568,7 +568,7 @@ namespace Janus.Windows.ButtonBar
 						ha = false;
 						return;
 					}
-					if (ib != null && hk)
+					if (ib != null && allowDragGroups)
 					{
 						bool allowDrop = AllowDrop;
 						JNSN.a(this, true);
@@ -660,8 +660,8 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(true)]
 		public Boolean AllowDragGroups
 		{
-			get { return hk; }
-			set { hk = value; }
+			get { return allowDragGroups; }
+			set { allowDragGroups = value; }
 		}
 
 		public void RenameItem(ButtonBarItem item)
@@ -677,7 +677,7 @@ namespace Janus.Windows.ButtonBar
 			Rectangle bounds = item.b();
 			if (ig.View == ButtonBarView.SmallIcons)
 				bounds = item.c();
-			else if (jk == SelectionArea.FullItem)
+			else if (selectionArea == SelectionArea.FullItem)
 				bounds.Height += 6;
 			// The editor sits 2 px inside the item on every side.
 			bounds.Inflate(-2, -2);
@@ -866,7 +866,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal Boolean a(OwnerDrawnArea area)
 		{
-			if ((hn & area) != OwnerDrawnArea.None)
+			if ((ownerDrawnArea & area) != OwnerDrawnArea.None)
 				return true;
 			return false;
 		}
@@ -877,8 +877,8 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(OwnerDrawnArea.None)]
 		public OwnerDrawnArea OwnerDrawnArea
 		{
-			get { return hn; }
-			set { hn = value; }
+			get { return ownerDrawnArea; }
+			set { ownerDrawnArea = value; }
 		}
 
 		[Editor(typeof(FlagsEnumEditor), typeof(UITypeEditor))]
@@ -887,16 +887,16 @@ namespace Janus.Windows.ButtonBar
 		[Description("Gets or sets a value specifying which parts of the ButtonBar will be drawn using Windows XP Visual Styles.")]
 		public ThemedArea ThemedAreas
 		{
-			get { return ho; }
+			get { return themedAreas; }
 			set
 			{
-				if (ho != value)
+				if (themedAreas != value)
 				{
 					// Layout is rebuilt only when the Holders bit changes. Other theme bits need
 					// just a repaint.
-					if ((ho & ThemedArea.Holders) != (value & ThemedArea.Holders))
+					if ((themedAreas & ThemedArea.Holders) != (value & ThemedArea.Holders))
 						this.a(false);
-					ho = value;
+					themedAreas = value;
 					Invalidate();
 				}
 			}
@@ -977,9 +977,9 @@ namespace Janus.Windows.ButtonBar
 			ib = null;
 			hw = null;
 			// After release, a selected item that was left in a non-Normal state is redrawn.
-			if (ic != null && ic.nk != ItemState.Normal && !gg)
+			if (selectedItem != null && selectedItem.nk != ItemState.Normal && !gg)
 			{
-				this.e(ic);
+				this.e(selectedItem);
 				this.e((ButtonBarItem)null);
 			}
 		}
@@ -994,12 +994,12 @@ namespace Janus.Windows.ButtonBar
 		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
 		public ButtonBarGroupCollection Groups
 		{
-			get { return hs; }
+			get { return groups; }
 		}
 
 		internal void a(ButtonBarGroupCollection groups)
 		{
-			hs = groups;
+			groups = groups;
 			this.a(true);
 		}
 
@@ -1061,12 +1061,12 @@ namespace Janus.Windows.ButtonBar
 		[Description("The color of the border of the control and headers when its border style is flat.")]
 		public Color FlatBorderColor
 		{
-			get { return hv; }
+			get { return flatBorderColor; }
 			set
 			{
-				if (hv != value)
+				if (flatBorderColor != value)
 				{
-					hv = value;
+					flatBorderColor = value;
 					it.i(value);
 					if (fr != null)
 					{
@@ -1087,7 +1087,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// The color is serialized only when it differs from ControlDark, the value
 			// ResetFlatBorderColor restores.
-			return !(hv.Equals(SystemColors.ControlDark));
+			return !(flatBorderColor.Equals(SystemColors.ControlDark));
 		}
 
 		public void ResetFlatBorderColor()
@@ -1130,10 +1130,10 @@ namespace Janus.Windows.ButtonBar
 		[DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
 		public ButtonBarItem SelectedItem
 		{
-			get { return ic; }
+			get { return selectedItem; }
 			set
 			{
-				if (!Object.ReferenceEquals(ic, value))
+				if (!Object.ReferenceEquals(selectedItem, value))
 				{
 					// Handlers may cancel. On cancel the current selection is kept and only the
 					// requested item is reset.
@@ -1146,32 +1146,32 @@ namespace Janus.Windows.ButtonBar
 						Invalidate();
 						return;
 					}
-					// The old item is deselected and repainted before ic changes, so its inflated
+					// The old item is deselected and repainted before selectedItem changes, so its inflated
 					// bounds are cleared first.
-					if (ic != null)
+					if (selectedItem != null)
 					{
-						ic.nk = ItemState.Normal;
-						ic.a(false);
-						Invalidate(Rectangle.Inflate(ic.c(), 4, 4));
+						selectedItem.nk = ItemState.Normal;
+						selectedItem.a(false);
+						Invalidate(Rectangle.Inflate(selectedItem.c(), 4, 4));
 						Update();
 					}
-					ic = value;
-					if (ic != null)
-						ic.a(true);
+					selectedItem = value;
+					if (selectedItem != null)
+						selectedItem.a(true);
 					EventArgs selectedArgs = new EventArgs();
 					OnItemSelected(selectedArgs);
-					if (ic != null)
+					if (selectedItem != null)
 					{
 						// Selecting an item in another group switches SelectedGroup to that group.
 						// This happens after ItemSelected is raised and before EnsureVisible.
-						if (!Object.ReferenceEquals(ic.mp.a(), ig))
+						if (!Object.ReferenceEquals(selectedItem.mp.a(), ig))
 						{
-							SelectedGroup = ic.mp.a();
+							SelectedGroup = selectedItem.mp.a();
 							Update();
 						}
 						if (gg)
-							ic.nk = ItemState.Selected;
-						EnsureVisible(ic);
+							selectedItem.nk = ItemState.Selected;
+						EnsureVisible(selectedItem);
 					}
 					Invalidate();
 				}
@@ -1181,8 +1181,8 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(DragMode.Automatic)]
 		public DragMode DragMode
 		{
-			get { return id; }
-			set { id = value; }
+			get { return dragAppearance; }
+			set { dragAppearance = value; }
 		}
 	}
 }

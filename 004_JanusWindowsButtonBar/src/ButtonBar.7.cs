@@ -230,7 +230,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private void a(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
 		{
-			if (!go)
+			if (!headerGroupVisible)
 				return;
 			bool handled = false;
 			// When true, each header is first offered to DrawButtonBarArea handlers. Default
@@ -239,7 +239,7 @@ namespace Janus.Windows.ButtonBar
 
 			ButtonBarFormatStyle r4 = style.a(jq);
 
-			foreach (ButtonBarGroup group in hs)
+			foreach (ButtonBarGroup group in groups)
 			{
 				if (!group.Visible)
 					continue;
@@ -824,7 +824,7 @@ namespace Janus.Windows.ButtonBar
 				if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
 				{
 					it.b(this.BackColor);
-					it.i(this.hv);
+					it.i(this.flatBorderColor);
 
 					rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
 				}
@@ -875,7 +875,7 @@ namespace Janus.Windows.ButtonBar
 			else if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				it.b(this.BackColor);
-				it.i(this.hv);
+				it.i(this.flatBorderColor);
 
 				rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
 			}
@@ -898,7 +898,7 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(ImageDrawMode.Stretched), Description("Specifies how the background image of the ButtonBar is drawn.")]
 		public ImageDrawMode BackgroundImageDrawMode
 		{
-			get { return jj; }
+			get { return imageDrawMode; }
 			set
 			{
 				// Values cast from undefined integers are rejected with
@@ -907,9 +907,9 @@ namespace Janus.Windows.ButtonBar
 					throw new InvalidEnumArgumentException();
 
 				// Setting the same value does nothing. A change repaints only the gn area.
-				if (value != jj)
+				if (value != imageDrawMode)
 				{
-					jj = value;
+					imageDrawMode = value;
 					Invalidate(this.gn);
 				}
 			}
@@ -928,12 +928,12 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(SelectionArea.Image), Description("Specifies which part of the ButtonBarItem objects will be selected when the mouse pointer moves over them.")]
 		public SelectionArea SelectionArea
 		{
-			get { return jk; }
+			get { return selectionArea; }
 			set
 			{
-				if (jk != value)
+				if (selectionArea != value)
 				{
-					jk = value;
+					selectionArea = value;
 					v();
 				}
 			}
@@ -982,7 +982,7 @@ namespace Janus.Windows.ButtonBar
 		 Description("Returns the ButtonBarAreasStyle object used to specify the Style for the areas in the ButtonBar control.")]
 		public ButtonBarVisualStyleAreas VisualStyleAreas
 		{
-			get { return jl; }
+			get { return visualStyleAreas; }
 		}
 		#endregion
 
@@ -996,7 +996,7 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(VisualStyle.Standard), Description("Specifies the the appearance for the ButtonBar control.")]
 		public VisualStyle VisualStyle
 		{
-			get { return jm; }
+			get { return visualStyle; }
 			set
 			{
 				if (!Enum.IsDefined(typeof(VisualStyle), value))
@@ -1006,10 +1006,10 @@ namespace Janus.Windows.ButtonBar
 				if (value == VisualStyle.Default)
 					value = VisualStyle.Standard;
 
-				if (jm != value)
+				if (visualStyle != value)
 				{
-					jm = value;
-					if (jm == VisualStyle.Office2003)
+					visualStyle = value;
+					if (visualStyle == VisualStyle.Office2003)
 					{
 						SelectedItemFormatStyle.a(ButtonBarStyle.Office2003);
 						HoverItemFormatStyle.a(ButtonBarStyle.Office2003);
@@ -1045,12 +1045,12 @@ namespace Janus.Windows.ButtonBar
 		[DefaultValue(Janus.Windows.ButtonBar.ItemAppearance.PopUp), Description("Indicates the appearance of the ButtonBarItem objects in the ButtonBar control.")]
 		public ItemAppearance ItemAppearance
 		{
-			get { return jn; }
+			get { return itemAppearance; }
 			set
 			{
-				if (jn != value)
+				if (itemAppearance != value)
 				{
-					jn = value;
+					itemAppearance = value;
 					this.Invalidate();
 				}
 			}
@@ -1093,7 +1093,7 @@ namespace Janus.Windows.ButtonBar
 			Rectangle imageToDraw = imageRectangle;
 
 			//Create the rectangle to draw the image stretch
-			if (jk == SelectionArea.FullItem)
+			if (selectionArea == SelectionArea.FullItem)
 			{
 				imageToDraw = item.a();
 			}
@@ -1135,7 +1135,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				// With Normal appearance, a focused or selected item gets a PopUp frame. Every
 				// other case keeps Flat.
-				if (jn == ItemAppearance.Normal)
+				if (itemAppearance == ItemAppearance.Normal)
 					groupAppearance = GroupAppearance.PopUp;
 			}
 
@@ -1182,7 +1182,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				// In Normal appearance or the themed branch, a selected image is shifted 1 px
 				// right and down. With the 28x28 example it moves from (2,2) to (3,3).
-				if (jn == ItemAppearance.Normal || onlyHandleOwnerDrawnArea)
+				if (itemAppearance == ItemAppearance.Normal || onlyHandleOwnerDrawnArea)
 					imageToDraw.Offset(1, 1);
 			}
 
@@ -1197,7 +1197,7 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				alpha = b(item);
-				JNSN.a(grfx, item.Icon, image, alpha, gk, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
+				JNSN.a(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
 			}
 
 			if (drawItemName)
@@ -1272,7 +1272,7 @@ namespace Janus.Windows.ButtonBar
 			bool nst = false;
 
 			// The flat text variant is used for Flat appearance or the Office2003 items style.
-			if (jn == ItemAppearance.Flat || vs == VisualStyle.Office2003)
+			if (itemAppearance == ItemAppearance.Flat || vs == VisualStyle.Office2003)
 				nst = true;
 
 			System.Drawing.Rectangle textRectangle = item.b();
