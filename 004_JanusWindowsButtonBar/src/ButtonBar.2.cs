@@ -205,16 +205,16 @@ namespace Janus.Windows.ButtonBar
 			this.ApplyChanges(true);
 			this.previousSelItem = null;
 			this.previousSelRect = Rectangle.Empty;
-			this.headerGroup = new JNSP(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.imageList);
-			this.bodyGroup = new JNSP(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.imageList);
+			this.primaryHelper = new JNSP(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.imageList);
+			this.secondaryHelper = new JNSP(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.imageList);
 			// The header group's scroll button scrolls up, and the body group's scroll button
 			// scrolls down.
-			this.headerGroup.ScrollClick+=new EventHandler(HeaderGroup_Click);
-			this.bodyGroup.Visible = true;
-			this.headerGroup.Visible = true;
-			this.bodyGroup.Bounds = Rectangle.Empty;
-			this.headerGroup.Bounds = Rectangle.Empty;
-			this.bodyGroup.ScrollClick += new EventHandler(BodyGroup_Click);
+			this.primaryHelper.ScrollClick+=new EventHandler(HeaderGroup_Click);
+			this.secondaryHelper.Visible = true;
+			this.primaryHelper.Visible = true;
+			this.secondaryHelper.Bounds = Rectangle.Empty;
+			this.primaryHelper.Bounds = Rectangle.Empty;
+			this.secondaryHelper.ScrollClick += new EventHandler(BodyGroup_Click);
 			this.groupsBackgroundFormatStyle = new ButtonBarFormatStyle(this,PredefinedStyle.GroupBackground);
 			this.groupsFormatStyle = new ButtonBarFormatStyle(this,PredefinedStyle.Groups);
 			this.itemsFormatStyle = new ButtonBarFormatStyle(this,PredefinedStyle.Items);
@@ -222,15 +222,15 @@ namespace Janus.Windows.ButtonBar
 			this.hoverGroupFormatStyle = new ButtonBarFormatStyle(this,PredefinedStyle.Hot);
 			this.selectedItemFormatStyle = new ButtonBarFormatStyle(this,PredefinedStyle.Selected);
 			// Both groups share the same hover style instance, so changing it affects both.
-			this.bodyGroup.FormatStyle = this.hoverItemFormatStyle;
-			this.headerGroup.FormatStyle = this.hoverItemFormatStyle;
+			this.secondaryHelper.FormatStyle = this.hoverItemFormatStyle;
+			this.primaryHelper.FormatStyle = this.hoverItemFormatStyle;
 
 
-			this.Controls.Add(this.headerGroup);
-			this.Controls.Add(this.bodyGroup);
+			this.Controls.Add(this.primaryHelper);
+			this.Controls.Add(this.secondaryHelper);
 			
 			// Where the two groups overlap, the body group is drawn on top.
-			this.bodyGroup.BringToFront();
+			this.secondaryHelper.BringToFront();
 
 			this.ScrollLocation = ScrollLocation.ItemsLevel;
 
@@ -241,7 +241,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		protected override void Dispose( bool disposing )
 		{
-			// The components container owns scrollTimer and imageList, so disposing it disposes
+			// The components container owns timer and imageList, so disposing it disposes
 			// both.
 			if (disposing && components != null) {
 				components.Dispose();
@@ -256,10 +256,10 @@ namespace Janus.Windows.ButtonBar
 		private void InitializeComponent()
 		{
 			this.components = new System.ComponentModel.Container();
-			this.scrollTimer = new System.Windows.Forms.Timer(this.components);
+			this.timer = new System.Windows.Forms.Timer(this.components);
 			this.imageList = new System.Windows.Forms.ImageList(this.components);
-			this.txtItem = new System.Windows.Forms.TextBox();
-			this.scrollTimer.Tick += new System.EventHandler(this.ScrollTimer_Tick);
+			this.editTextBox = new System.Windows.Forms.TextBox();
+			this.timer.Tick += new System.EventHandler(this.ScrollTimer_Tick);
 			// 
 			// imageList
 			// 
@@ -267,17 +267,17 @@ namespace Janus.Windows.ButtonBar
 			this.imageList.ImageSize = new System.Drawing.Size(15, 15);
 			this.imageList.TransparentColor = System.Drawing.Color.Magenta;
 			// 
-			// txtItem
+			// editTextBox
 			// 
-			this.txtItem.AutoSize = false;
-			this.txtItem.BorderStyle = System.Windows.Forms.BorderStyle.None;
-			this.txtItem.Location = new System.Drawing.Point(230, 17);
-			this.txtItem.Multiline = true;
-			this.txtItem.Name = "txtItem";
-			this.txtItem.Size = new System.Drawing.Size(0, 0);
-			this.txtItem.TabIndex = 0;
-			this.txtItem.Text = "";
-			this.txtItem.Leave+=new EventHandler(txtItem_Leave);
+			this.editTextBox.AutoSize = false;
+			this.editTextBox.BorderStyle = System.Windows.Forms.BorderStyle.None;
+			this.editTextBox.Location = new System.Drawing.Point(230, 17);
+			this.editTextBox.Multiline = true;
+			this.editTextBox.Name = "editTextBox";
+			this.editTextBox.Size = new System.Drawing.Size(0, 0);
+			this.editTextBox.TabIndex = 0;
+			this.editTextBox.Text = "";
+			this.editTextBox.Leave+=new EventHandler(txtItem_Leave);
 			
 		}
 		#endregion
@@ -302,7 +302,7 @@ namespace Janus.Windows.ButtonBar
 			} else {			   
 				if ((onH) &&(this.group.Enabled))
 				{
-					this.scrollTimer.Start();
+					this.timer.Start();
 					this.selItem = null;
 					this.SelectItem(null);
 					// The group is fully initialized only on the first open, with a non-empty
@@ -316,16 +316,16 @@ namespace Janus.Windows.ButtonBar
 					else
 						this.SelectedGroup = this.group;
 					this.Update();
-					this.scrollTimer.Stop();
-					this.scrollTimer.Dispose();
+					this.timer.Stop();
+					this.timer.Dispose();
 
 					// The hover state is reset so the next tick does not open the same group
 					// again; -1 marks no pending index.
 					this.onH = false;
 					this.group = null;
 					this.indexTemp = -1;			
-					this.scrollTimer.Stop();
-					this.scrollTimer.Dispose();
+					this.timer.Stop();
+					this.timer.Dispose();
 				}
 			}
 		}
@@ -793,22 +793,22 @@ namespace Janus.Windows.ButtonBar
 				// there is now something below or to the right to scroll back to.
 				if (lastItem==null) 
 				{
-					this.bodyGroup.ButtonVisible = false;
+					this.secondaryHelper.ButtonVisible = false;
 				} else 
 				{
 					if (!horizontal) 
 					{
 						rectangle = lastItem.Rectangle;
-						if (rectangle.Bottom > this.groupRectangle.Bottom && !this.bodyGroup.ButtonVisible) 
+						if (rectangle.Bottom > this.groupRectangle.Bottom && !this.secondaryHelper.ButtonVisible) 
 						{
-							this.bodyGroup.ButtonVisible=true;
+							this.secondaryHelper.ButtonVisible=true;
 						}
 					} else 
 					{
 						rectangle = lastItem.Rectangle;
-						if (rectangle.Right > this.groupRectangle.Right && !this.bodyGroup.ButtonVisible) 
+						if (rectangle.Right > this.groupRectangle.Right && !this.secondaryHelper.ButtonVisible) 
 						{
-							this.bodyGroup.ButtonVisible=true;
+							this.secondaryHelper.ButtonVisible=true;
 						}
 					}
 				}
@@ -875,14 +875,14 @@ namespace Janus.Windows.ButtonBar
 				if (!horizontal) 
 				{
 					rectangle = lastItem.TextBounds;
-					if (rectangle.Bottom > this.groupRectangle.Bottom && !this.bodyGroup.ButtonVisible) 
-						this.bodyGroup.ButtonVisible=true;
+					if (rectangle.Bottom > this.groupRectangle.Bottom && !this.secondaryHelper.ButtonVisible) 
+						this.secondaryHelper.ButtonVisible=true;
 				} 
 				else 
 				{
 					rectangle = lastItem.TextBounds;
-					if (rectangle.Right > this.groupRectangle.Right && !this.bodyGroup.ButtonVisible) 
-						this.bodyGroup.ButtonVisible=true;
+					if (rectangle.Right > this.groupRectangle.Right && !this.secondaryHelper.ButtonVisible) 
+						this.secondaryHelper.ButtonVisible=true;
 				}
 			}
 			// In horizontal small-icon view the new first visible item is the one under the area's
@@ -898,7 +898,7 @@ namespace Janus.Windows.ButtonBar
 			// At index 0 there is nothing left to scroll back to, so the up button is hidden.
 			if (this.selItem != null && this.selItem.Index == 0) 
 			{
-				this.headerGroup.ButtonVisible = false;
+				this.primaryHelper.ButtonVisible = false;
 			}		
 
 			// Elapsed DateTime ticks (100-nanosecond units) are written only to the debug output.

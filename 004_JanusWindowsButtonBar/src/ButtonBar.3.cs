@@ -13,8 +13,8 @@ namespace Janus.Windows.ButtonBar
 	public partial class ButtonBar : Control, IJanusControl
 	{
 		/// <summary>
-		/// Shifts every item of ig back by one step of hx's size, then moves hx forward and updates
-		/// fo and fr. Any exception is caught and dropped, so callers never see a failure here.
+		/// Shifts every item of activeGroup back by one step of hx's size, then moves hx forward and updates
+		/// primaryHelper and secondaryHelper. Any exception is caught and dropped, so callers never see a failure here.
 		/// </summary>
 		internal void Updationgroups()
 		{
@@ -26,8 +26,8 @@ namespace Janus.Windows.ButtonBar
 				bool fullItem;
 
 				hori = false;
-				if (this.il == ButtonBarOrientation.Horizontal) hori = true;
-				iterItem = ByLastVisibleItem( this.ig );
+				if (this.orientation == ButtonBarOrientation.Horizontal) hori = true;
+				iterItem = ByLastVisibleItem( this.activeGroup );
 				// Returns before any item moves. iterItem has been looked up but not used.
 				if( this.hx == null )
 				{
@@ -35,9 +35,9 @@ namespace Janus.Windows.ButtonBar
 				}
 				pimItem = WhereFirstVisibleItem( this.hx.Index );
 
-				if( this.ig.View == ButtonBarView.SmallIcons )
+				if( this.activeGroup.View == ButtonBarView.SmallIcons )
 				{
-					foreach( ButtonBarItem item in this.ig.Items )
+					foreach( ButtonBarItem item in this.activeGroup.Items )
 					{
 						if( !hori )
 							item.ClientArea_Y = item.ClientArea_Y - this.hx.ClientArea.Height;
@@ -45,10 +45,10 @@ namespace Janus.Windows.ButtonBar
 							item.ClientArea_X = item.ClientArea_X - this.hx.ClientArea.Width;
 					}
 
-					Invalidate( this.gn );
+					Invalidate( this.clientArea );
 					allGroups_CollectionChanged();
 					// pimItem was looked up before the shift. Horizontally the item is instead
-					// found one pixel inside the top-left corner of gn, after the shift.
+					// found one pixel inside the top-left corner of clientArea, after the shift.
 					if( this.hx.Index < iterItem.Index )
 					{
 						if( !hori )
@@ -57,29 +57,29 @@ namespace Janus.Windows.ButtonBar
 						}
 						else
 						{
-							this.hx = ItemAtLocation( this.gn.Left + 1, this.gn.Top + 1 );
+							this.hx = ItemAtLocation( this.clientArea.Left + 1, this.clientArea.Top + 1 );
 						}
 					}
 
 					if( this.hx.Index > 0 )
 					{
-						if( !this.fo.Enabled )
+						if( !this.primaryHelper.Enabled )
 						{
-							this.fo.SetMode( true );
+							this.primaryHelper.SetMode( true );
 						}
 					}
 
-					// fr is switched off once the last visible item's far edge lies inside gn. A
+					// secondaryHelper is switched off once the last visible item's far edge lies inside clientArea. A
 					// null iterItem counts as inside.
 					if( !hori )
 					{
-						if( iterItem == null || iterItem.ClientArea.Bottom < this.gn.Bottom )
-							this.fr.SetMode( false );
+						if( iterItem == null || iterItem.ClientArea.Bottom < this.clientArea.Bottom )
+							this.secondaryHelper.SetMode( false );
 					}
 					else
 					{
-						if( iterItem == null || iterItem.ClientArea.Right < this.gn.Right )
-							this.fr.SetMode( false );
+						if( iterItem == null || iterItem.ClientArea.Right < this.clientArea.Right )
+							this.secondaryHelper.SetMode( false );
 					}
 				}
 				else
@@ -105,7 +105,7 @@ namespace Janus.Windows.ButtonBar
 						itemHeight = itemHeight - 25;
 					}
 
-					foreach( ButtonBarItem item in this.ig.Items )
+					foreach( ButtonBarItem item in this.activeGroup.Items )
 					{
 						if( !hori )
 						{
@@ -135,7 +135,7 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 
-					Invalidate( this.gn );
+					Invalidate( this.clientArea );
 
 					if( pimItem != null )
 					{
@@ -146,21 +146,21 @@ namespace Janus.Windows.ButtonBar
 					{
 						if( this.hx.Index > 0 )
 						{
-							if( !this.fo.Enabled )
-								this.fo.SetMode( true );
+							if( !this.primaryHelper.Enabled )
+								this.primaryHelper.SetMode( true );
 						}
 					}
 
 					// The caption box is measured here, since it lies past the icon's client area.
 					if( !hori )
 					{
-						if( iterItem.ButtonArea.Bottom < this.gn.Bottom )
-							this.fr.SetMode( false );
+						if( iterItem.ButtonArea.Bottom < this.clientArea.Bottom )
+							this.secondaryHelper.SetMode( false );
 					}
 					else
 					{
-						if( iterItem.ButtonArea.Right < this.gn.Right )
-							this.fr.SetMode( false );
+						if( iterItem.ButtonArea.Right < this.clientArea.Right )
+							this.secondaryHelper.SetMode( false );
 					}
 				}
 			}
@@ -206,15 +206,15 @@ namespace Janus.Windows.ButtonBar
 			{
 				if( this.scrollLocation != value )
 				{
-					// fr and fo get the same reset, with the new location, before the layout pass
+					// secondaryHelper and primaryHelper get the same reset, with the new location, before the layout pass
 					// runs.
 					this.scrollLocation = value;
-					this.fr.SetMode( true );
-					this.fr.Bounds = Rectangle.Empty;
-					this.fr.ScrollLocation = value;
-					this.fo.SetMode( true );
-					this.fo.Bounds = Rectangle.Empty;
-					this.fo.ScrollLocation = value;
+					this.secondaryHelper.SetMode( true );
+					this.secondaryHelper.Bounds = Rectangle.Empty;
+					this.secondaryHelper.ScrollLocation = value;
+					this.primaryHelper.SetMode( true );
+					this.primaryHelper.Bounds = Rectangle.Empty;
+					this.primaryHelper.ScrollLocation = value;
 					RefreshLayout( true );
 				}
 			}
@@ -335,12 +335,12 @@ namespace Janus.Windows.ButtonBar
 			sf1.Alignment = StringAlignment.Center;
 			sf1.LineAlignment = StringAlignment.Center;
 			int maxX, maxWidth, maxHeight;
-			int currY = this.gn.Top;
+			int currY = this.clientArea.Top;
 			Font ft1 = null;
 			if( this.hx == null || !this.hx.Visible )
 			{
-				this.hx = ByFirstVisibleItem(this.ig);
-				maxX = this.gn.Left;
+				this.hx = ByFirstVisibleItem(this.activeGroup);
+				maxX = this.clientArea.Left;
 			}
 			else
 			{
@@ -371,8 +371,8 @@ namespace Janus.Windows.ButtonBar
 				maxWidth = (int)f2.GetFont(this.Font).GetHeight( g );
 				// Vertical centring of icon + 3 + two caption lines, e.g. (100 - (32 + 3 + 26)) /
 				// 2 = 19.
-				currY = ( this.gn.Height - ( maxHeight + 3 + maxWidth * 2 ) ) / 2;
-				maxX = this.gn.Left + 12;
+				currY = ( this.clientArea.Height - ( maxHeight + 3 + maxWidth * 2 ) ) / 2;
+				maxX = this.clientArea.Left + 12;
 				for( size1 = this.hx.Index; size1 < group.Items.Count; size1++ )
 				{
 					item = group.Items[size1];
@@ -389,7 +389,7 @@ namespace Janus.Windows.ButtonBar
 						item.ClientArea = rect1;
 						// Caption box is 10 px wider than the client area on each side. Its height
 						// is the wrapped text height + 6.
-						rect2 = new Rectangle( rect1.Left - 10, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.gn.Bottom - item.ClientArea.Bottom );
+						rect2 = new Rectangle( rect1.Left - 10, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.clientArea.Bottom - item.ClientArea.Bottom );
 						rect2.Height = (int)g.MeasureString(item.Text, ft1, rect2.Width, sf1 ).Height + 6;
 
 						item.ButtonArea = rect2;
@@ -399,7 +399,7 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				// Items before hx headerGroupVisible leftward from hx's caption box. Their caption boxes are not
-				// measured and run down to gn.Bottom.
+				// measured and run down to clientArea.Bottom.
 				if( this.hx.Index > 0 )
 				{
 					maxX = this.hx.ButtonArea.Left - 5;
@@ -416,7 +416,7 @@ namespace Janus.Windows.ButtonBar
 							Rectangle rect3 = new Rectangle( maxX + 10, currY, size3, maxHeight );
 							rect3.Inflate( 0, 2 );
 							item.ClientArea = rect3;
-							Rectangle rect4 = new Rectangle( maxX, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.gn.Bottom - item.ClientArea.Bottom );
+							Rectangle rect4 = new Rectangle( maxX, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.clientArea.Bottom - item.ClientArea.Bottom );
 							item.ButtonArea = rect4;
 
 							maxX = rect3.Left - 15;
@@ -446,13 +446,13 @@ namespace Janus.Windows.ButtonBar
 						}
 						tempItem.buttonWidth = 0;
 						wid = this.MeasureItemHeight( g, tempItem, f3 );
-						// When an item would cross gn.Bottom, the column closes and a new one
+						// When an item would cross clientArea.Bottom, the column closes and a new one
 						// starts one column width to the right. Every item in the closed column
 						// gets the column's widest width.
-						if( wid + currY > this.gn.Bottom )
+						if( wid + currY > this.clientArea.Bottom )
 						{
 							maxX += maxWidth1;
-							currY = this.gn.Top;
+							currY = this.clientArea.Top;
 							foreach( ButtonBarItem iter in list1 )
 							{
 								iter.ButtonWidth = maxWidth1;
@@ -483,8 +483,8 @@ namespace Janus.Windows.ButtonBar
 				if( this.hx.Index > 0 )
 				{
 					maxWidth1 = 0;
-					currY = this.gn.Bottom;
-					maxX = this.gn.Left;
+					currY = this.clientArea.Bottom;
+					maxX = this.clientArea.Left;
 					for( currPos = this.hx.Index - 1; currPos >= 0; currPos-- )
 					{
 						item1 = group.Items[currPos];
@@ -505,21 +505,21 @@ namespace Janus.Windows.ButtonBar
 							item1.ClientArea = new Rectangle( maxX, currY, currWidth, wid );
 							list1.Add( item1 );
                             // The check assumes the next item is as tall as this one. The column
-                            // closes once another item of that height would cross gn.Top.
-                            if (currY - wid < this.gn.Top)
+                            // closes once another item of that height would cross clientArea.Top.
+                            if (currY - wid < this.clientArea.Top)
                             {
                                 maxX -= maxWidth1;
-                                maxX1 = currY - this.gn.Top;
+                                maxX1 = currY - this.clientArea.Top;
                                 foreach (ButtonBarItem iter in list1)
                                 {
                                     iter.ButtonWidth = maxWidth1;
                                     // A closed column is moved left by its own width and up by its
-                                    // unused top space, so it starts at gn.Top. Columns before hx
-                                    // therefore pile up leftward from gn.Left.
+                                    // unused top space, so it starts at clientArea.Top. Columns before hx
+                                    // therefore pile up leftward from clientArea.Left.
                                     iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
                                     iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(maxX1);
                                 }
-                                currY = this.gn.Bottom;
+                                currY = this.clientArea.Bottom;
                                 maxWidth1 = 0;
                                 list1.Clear();
                             }
@@ -531,7 +531,7 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				currY1 = currY - this.gn.Top;
+				currY1 = currY - this.clientArea.Top;
 				foreach( ButtonBarItem iter in list1 )
 				{
 					iter.ButtonWidth = maxWidth1;
@@ -555,15 +555,15 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarFormatStyle groupFormat = backStyle.GetStyle(js);
 			ButtonBarFormatStyle innerStyle = groupFormat.GetStyle(group.ItemsFormatStyle);
 			ButtonBarFormatStyle itemStyle;
-			int maxY = this.gn.Top;
+			int maxY = this.clientArea.Top;
 			int maxHeight;
 			int maxWidth;
 			Size size;
-			int maxX = this.gn.Left;
+			int maxX = this.clientArea.Left;
 
 			if( this.hx == null || !this.hx.Visible )
 			{
-				this.hx = ByFirstVisibleItem(this.ig);
+				this.hx = ByFirstVisibleItem(this.activeGroup);
 			}
 
 			int wid, hei;
@@ -596,9 +596,9 @@ namespace Janus.Windows.ButtonBar
 			int size2, minX;
 			ButtonBarItem item1;
 			Font ft1;
-			if( this.il == ButtonBarOrientation.Vertical )
+			if( this.orientation == ButtonBarOrientation.Vertical )
 			{
-				maxWidth = this.gn.Width;
+				maxWidth = this.clientArea.Width;
 				for( size3 = this.hx.Index; size3 < group.Items.Count; size3++ )
 				{
 					item1 = group.Items[size3];
@@ -671,13 +671,13 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				// maxY is reused as two lines of caption height. `height` is the shared icon top,
-				// centred from the list-wide size before any per-item size is read. Example: gn
-				// 100 high, 13 px font, 32 px icon gives gn.Top + (100 - 32 - 26) / 2 = gn.Top +
+				// centred from the list-wide size before any per-item size is read. Example: clientArea
+				// 100 high, 13 px font, 32 px icon gives clientArea.Top + (100 - 32 - 26) / 2 = clientArea.Top +
 				// 21.
-				maxHeight = this.gn.Bottom - this.gn.Top;
+				maxHeight = this.clientArea.Bottom - this.clientArea.Top;
 				maxY = (int)innerStyle.GetFont( this.Font ).GetHeight(g) * 2;
 
-				int height = this.gn.Top;
+				int height = this.clientArea.Top;
 				height += (maxHeight - hei - maxY )/2;
 				for( size2 = this.hx.Index; size2 < group.Items.Count; size2++ )
 				{
@@ -698,7 +698,7 @@ namespace Janus.Windows.ButtonBar
 						tempVisibleRect.Height = (int)g.MeasureString(iter.Text, ft1, tempVisibleRect.Width, sf1 ).Height;
 						iter.ButtonArea = tempVisibleRect;
 
-						iter.ClientArea = new Rectangle( maxX, gn.Y, maxWidth, maxHeight );
+						iter.ClientArea = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
 
 						iter.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
 						maxX = iter.ClientArea.Right;
@@ -731,7 +731,7 @@ namespace Janus.Windows.ButtonBar
 							tempRect.Height = (int)g.MeasureString(item1.Text, tempFont, tempRect.Width, sf1 ).Height;
 							item1.ButtonArea = tempRect;
 
-							item1.ClientArea = new Rectangle( maxX, gn.Y, maxWidth, maxHeight );
+							item1.ClientArea = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
 
 							item1.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
 
@@ -777,11 +777,11 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				int maxX;
-				// Layout starts at hx's top when hx is visible, else at gn.Top.
+				// Layout starts at hx's top when hx is visible, else at clientArea.Top.
 				if( this.hx == null || !this.hx.Visible )
 				{
-					this.hx = ByFirstVisibleItem(this.ig);
-					maxX = this.gn.Top;
+					this.hx = ByFirstVisibleItem(this.activeGroup);
+					maxX = this.clientArea.Top;
 				}
 				else
 				{
@@ -816,7 +816,7 @@ namespace Janus.Windows.ButtonBar
 							number.buttonWidth = fnt1;
 							hei = this.MeasureItemHeight( g, number, f4 );
 
-							number.ClientArea = new Rectangle( this.gn.Left, maxX, this.gn.Width, hei );
+							number.ClientArea = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei );
 							
 							maxX = maxX + hei;
 
@@ -847,7 +847,7 @@ namespace Janus.Windows.ButtonBar
 								size.buttonWidth = maxWidth;
 								int hei2 = this.MeasureItemHeight( g, size, f4 );
 								maxX = maxX - hei2;
-								size.ClientArea = new Rectangle( this.gn.Left, maxX, this.gn.Width, hei2 );
+								size.ClientArea = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );
 
 								if( f4 != f2 )
 									f4.Dispose();
@@ -874,8 +874,8 @@ namespace Janus.Windows.ButtonBar
 					}
 					int hei2 = ( this.gm.Width - hei ) / 2;
 					// The +2 cancels the Inflate(2, 2) below, so hx keeps its earlier
-					// ClientArea.Top. From gn.Top, +10 leaves an 8 px top margin.
-					if( maxX == this.gn.Top )
+					// ClientArea.Top. From clientArea.Top, +10 leaves an 8 px top margin.
+					if( maxX == this.clientArea.Top )
 						maxX += 10;
 					else
 						maxX += 2;
@@ -907,9 +907,9 @@ namespace Janus.Windows.ButtonBar
 							tempVisibleItem.ClientArea = rect1;
 
 							ft1 = f4.GetFont(this.Font);
-							rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.gn.Width, (int)ft1.GetHeight(g) );
+							rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
 							rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
-							rect2.X = this.gn.Left + ( this.gn.Width - rect2.Width ) / 2;
+							rect2.X = this.clientArea.Left + ( this.clientArea.Width - rect2.Width ) / 2;
 							// The caption box starts at ClientArea.Bottom + 5 - 3, which is 2 px
 							// below the icon area. Updationgroups relies on that 2 px when it
 							// re-places ButtonArea_Y.
@@ -944,9 +944,9 @@ namespace Janus.Windows.ButtonBar
 								tempVisibleItem.ClientArea = rect1;
 
 								ft1 = f4.GetFont(this.Font);
-								rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.gn.Width, (int)ft1.GetHeight(g) );
+								rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
 								rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
-								rect2.X = this.gn.Left + ( this.gn.Width - rect2.Width ) / 2;
+								rect2.X = this.clientArea.Left + ( this.clientArea.Width - rect2.Width ) / 2;
 								rect2.Inflate( 3, 3 );
 								tempVisibleItem.ButtonArea = rect2;
 								
@@ -1019,9 +1019,9 @@ namespace Janus.Windows.ButtonBar
 				}
 				min--;
 			}
-			// gn ends where the headers begin, e.g. gm.Right 200 with two 22 px headers and
-			// gn.Left 0 gives a width of 156.
-			gn.Width = posX - gn.Left;
+			// clientArea ends where the headers begin, e.g. gm.Right 200 with two 22 px headers and
+			// clientArea.Left 0 gives a width of 156.
+			clientArea.Width = posX - clientArea.Left;
 		}
 
 		private void ArrangeGroupsVertical( Graphics g, ButtonBarFormatStyle backStyle )
@@ -1063,9 +1063,9 @@ namespace Janus.Windows.ButtonBar
 				min--;
 			}
 
-			// Same rule bottom-up, e.g. gm.Bottom 300 with two 22 px headers gives gn a bottom of
+			// Same rule bottom-up, e.g. gm.Bottom 300 with two 22 px headers gives clientArea a bottom of
 			// 256.
-			gn.Height = curr_Bottom - gn.Top;
+			clientArea.Height = curr_Bottom - clientArea.Top;
 		}
 
 		/// <summary>

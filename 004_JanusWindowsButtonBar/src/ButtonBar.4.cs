@@ -22,8 +22,8 @@ namespace Janus.Windows.ButtonBar
 		#region Private Members
 
 		/// <summary>
-		/// Horizontal layout. Groups run left to right at full height, and fo and fr are placed
-		/// around gn. d calls this instead of its own vertical pass.
+		/// Horizontal layout. Groups run left to right at full height, and primaryHelper and secondaryHelper are placed
+		/// around clientArea. d calls this instead of its own vertical pass.
 		/// </summary>
 		private void c(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
@@ -40,7 +40,7 @@ namespace Janus.Windows.ButtonBar
 			int barHeight = System.Windows.Forms.SystemInformation.HorizontalScrollBarHeight;
 
 			// Loop through groups and size them.
-			if (headerGroupVisible && ig != null)
+			if (headerGroupVisible && activeGroup != null)
 			{
 				int groupWidth;
 
@@ -71,13 +71,13 @@ namespace Janus.Windows.ButtonBar
 
 						// The loop stops after the selected group, unless that group is last.
 						// Later groups are then placed by a(graphics, style). When the selected
-						// group is last there is no break, and gn is set after the loop from ig's
+						// group is last there is no break, and clientArea is set after the loop from activeGroup's
 						// bounds.
 						if (group.Selected && group.lk != (this.groups.Count - 1))
 						{
-							gn.X = group.Bounds.Right;
-							gn.Height = gm.Height;
-							gn.Y = top;
+							clientArea.X = group.Bounds.Right;
+							clientArea.Height = gm.Height;
+							clientArea.Y = top;
 
 							this.a(graphics, style);
 
@@ -100,40 +100,40 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				// Without headerGroupVisible or without ig, every group gets empty bounds and gn takes all of gm.
+				// Without headerGroupVisible or without activeGroup, every group gets empty bounds and clientArea takes all of gm.
 				// The scroll buttons are then placed and the method returns early.
-				gn = gm;
+				clientArea = gm;
 
 				foreach (ButtonBarGroup group in this.groups)
 				{
 					group.a(Rectangle.Empty);
 				}
 
-				fr.a(style);
-				fo.a(style);
+				secondaryHelper.a(style);
+				primaryHelper.a(style);
 
-				// RightBottom puts both buttons on the top row at gn's edges, sized to the system
+				// RightBottom puts both buttons on the top row at clientArea's edges, sized to the system
 				// scroll arrows. Otherwise both are inset 5 px from the sides and 6 px from the
-				// top. With gn.Right 200 and arrowWidth 17, fr.X is 178.
+				// top. With clientArea.Right 200 and arrowWidth 17, secondaryHelper.X is 178.
 				if (scrollLocation == ScrollLocation.RightBottom)
 				{
-					fo.Location = new Point(gn.Left, top);
-					fo.Size = new Size(arrowWidth, barHeight);
-					fr.Location = new Point(gn.Right - arrowWidth, top);
-					fr.Size = new Size(arrowWidth, barHeight);
+					primaryHelper.Location = new Point(clientArea.Left, top);
+					primaryHelper.Size = new Size(arrowWidth, barHeight);
+					secondaryHelper.Location = new Point(clientArea.Right - arrowWidth, top);
+					secondaryHelper.Size = new Size(arrowWidth, barHeight);
 				}
 				else
 				{
-					fo.Location = new Point(gn.Left + 5, gn.Top + 6);
-					fo.Size = new Size(arrowWidth, barHeight);
-					fr.Location = new Point(gn.Right - (arrowWidth + 5), gn.Top + 6);
-					fr.Size = new Size(arrowWidth, barHeight);
+					primaryHelper.Location = new Point(clientArea.Left + 5, clientArea.Top + 6);
+					primaryHelper.Size = new Size(arrowWidth, barHeight);
+					secondaryHelper.Location = new Point(clientArea.Right - (arrowWidth + 5), clientArea.Top + 6);
+					secondaryHelper.Size = new Size(arrowWidth, barHeight);
 				}
 
-				if ((ig != null) && (ig.md == true) && (ig.ContainerControl != null))
+				if ((activeGroup != null) && (activeGroup.md == true) && (activeGroup.ContainerControl != null))
 				{
-					ig.ContainerControl.Bounds = gn;
-					ig.ContainerControl.Visible = true;
+					activeGroup.ContainerControl.Bounds = clientArea;
+					activeGroup.ContainerControl.Visible = true;
 				}
 
 				r();
@@ -141,39 +141,39 @@ namespace Janus.Windows.ButtonBar
 				return;
 			}
 
-            // In RightBottom mode the selected header loses its own width from the top, and fo is
+            // In RightBottom mode the selected header loses its own width from the top, and primaryHelper is
             // drawn there as a square. A 30 x 200 header becomes y + 30 with height 170.
             if (scrollLocation == ScrollLocation.RightBottom)
             {
                 // Layout scroll buttons
-                Rectangle bounds = ig.Bounds;
+                Rectangle bounds = activeGroup.Bounds;
                 int buttonSize = bounds.Width;
 
                 bounds.Height = bounds.Height - buttonSize;
                 bounds.Y += buttonSize;
 
-                ig.a(bounds);
+                activeGroup.a(bounds);
 
-                fo.Location = new Point(ig.Bounds.Left, gm.Top);
-                fo.Size = new Size(buttonSize, buttonSize);
-                fo.a(style.a(ig.FormatStyle));
+                primaryHelper.Location = new Point(activeGroup.Bounds.Left, gm.Top);
+                primaryHelper.Size = new Size(buttonSize, buttonSize);
+                primaryHelper.a(style.a(activeGroup.FormatStyle));
 
-                // p returns ig when no visible group follows it. Then gn spans from ig's right
-                // edge to gm.Right minus one button. Example: gm.Right 500, ig right 120, button
-                // 30 gives gn.X 120, width 350 and fr at x 470.
+                // p returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
+                // edge to gm.Right minus one button. Example: gm.Right 500, activeGroup right 120, button
+                // 30 gives clientArea.X 120, width 350 and secondaryHelper at x 470.
                 ButtonBarGroup nextGroup = p();
 
-                if (ig == nextGroup)
+                if (activeGroup == nextGroup)
                 {
                     ji = true;
-                    gn.X = ig.Bounds.Right;
-                    gn.Width = gm.Right - gn.X - buttonSize;
-                    gn.Y = top;
-                    gn.Height = gm.Height;
+                    clientArea.X = activeGroup.Bounds.Right;
+                    clientArea.Width = gm.Right - clientArea.X - buttonSize;
+                    clientArea.Y = top;
+                    clientArea.Height = gm.Height;
 
-                    fr.Location = new Point(gn.Right, fo.Top);
-                    fr.Size = new Size(buttonSize, buttonSize);
-                    fr.a(fo.g());
+                    secondaryHelper.Location = new Point(clientArea.Right, primaryHelper.Top);
+                    secondaryHelper.Size = new Size(buttonSize, buttonSize);
+                    secondaryHelper.a(primaryHelper.g());
                 }
                 else
                 {
@@ -185,34 +185,34 @@ namespace Janus.Windows.ButtonBar
 
                     nextGroup.a(bounds);
 
-                    fr.Location = new Point(nextGroup.Bounds.Left, gm.Top);
-                    fr.Size = new Size(buttonSize, buttonSize);
-                    fr.a(style.a(groups[ig.lk + 1].FormatStyle));
+                    secondaryHelper.Location = new Point(nextGroup.Bounds.Left, gm.Top);
+                    secondaryHelper.Size = new Size(buttonSize, buttonSize);
+                    secondaryHelper.a(style.a(groups[activeGroup.lk + 1].FormatStyle));
                 }
             }
             else
             {
-                if (ig.lk == (this.groups.Count - 1))
+                if (activeGroup.lk == (this.groups.Count - 1))
                 {
-                    gn.X = ig.Bounds.Right;
-                    gn.Width = gm.Width - gn.X;
-                    gn.Y = gm.Top;
-                    gn.Height = gm.Height;
+                    clientArea.X = activeGroup.Bounds.Right;
+                    clientArea.Width = gm.Width - clientArea.X;
+                    clientArea.Y = gm.Top;
+                    clientArea.Height = gm.Height;
                 }
 
-                fo.Location = new Point(gn.Left + 5, gn.Top + 6);
-                fo.Size = new Size(arrowWidth, barHeight);
-                fo.a(style);
+                primaryHelper.Location = new Point(clientArea.Left + 5, clientArea.Top + 6);
+                primaryHelper.Size = new Size(arrowWidth, barHeight);
+                primaryHelper.a(style);
 
-                fr.Location = new Point(gn.Right - (arrowWidth + 5), gn.Top + 6);
-                fr.Size = new Size(arrowWidth, barHeight);
-                fr.a(style);
+                secondaryHelper.Location = new Point(clientArea.Right - (arrowWidth + 5), clientArea.Top + 6);
+                secondaryHelper.Size = new Size(arrowWidth, barHeight);
+                secondaryHelper.a(style);
             }
 
-            if ((ig != null) && (ig.md == true) && (ig.ContainerControl != null))
+            if ((activeGroup != null) && (activeGroup.md == true) && (activeGroup.ContainerControl != null))
             {
-                ig.ContainerControl.Bounds = gn;
-                ig.ContainerControl.Visible = true;
+                activeGroup.ContainerControl.Bounds = clientArea;
+                activeGroup.ContainerControl.Visible = true;
             }
 
             r();
@@ -224,24 +224,24 @@ namespace Janus.Windows.ButtonBar
         }
 
 		/// <summary>
-		/// Hiding ig moves SelectedGroup to the next visible group, or to the previous one when
-		/// none follows. q returns ig when neither exists. Showing a group while ig is null selects
+		/// Hiding activeGroup moves SelectedGroup to the next visible group, or to the previous one when
+		/// none follows. q returns activeGroup when neither exists. Showing a group while activeGroup is null selects
 		/// it. a(true) runs in every case.
 		/// </summary>
 		internal void a(ButtonBarGroup group, bool visible)
 		{
-			if ((visible == false) && (group == ig))
+			if ((visible == false) && (group == activeGroup))
 			{
 				ButtonBarGroup nextGroup = p();
 
-				if (ig == nextGroup)
+				if (activeGroup == nextGroup)
 				{
 					nextGroup = q();
 				}
 
 				this.SelectedGroup = nextGroup;
 			}
-			else if ((visible == true) && (ig == null))
+			else if ((visible == true) && (activeGroup == null))
 			{
 				this.SelectedGroup = group;
 			}
@@ -249,42 +249,42 @@ namespace Janus.Windows.ButtonBar
 		}
 
         /// <summary>
-        /// Returns the first visible group after ig in groups, or ig itself when none follows. Callers
-        /// compare the result with ig to detect the last visible group.
+        /// Returns the first visible group after activeGroup in groups, or activeGroup itself when none follows. Callers
+        /// compare the result with activeGroup to detect the last visible group.
         /// </summary>
         private ButtonBarGroup p()
         {
-            for (int i = ig.lk + 1; i < groups.Count; i++)
+            for (int i = activeGroup.lk + 1; i < groups.Count; i++)
             {
                 if (groups[i].Visible)
                 {
                     return groups[i];
                 }
             }
-            if (ig != null)
+            if (activeGroup != null)
             {
-                return ig;
+                return activeGroup;
             }
             return null;
         }
 
 		/// <summary>
-		/// Returns the nearest visible group before ig, or ig when none precedes it.
+		/// Returns the nearest visible group before activeGroup, or activeGroup when none precedes it.
 		/// </summary>
 		private ButtonBarGroup q()
 		{
-			for (int i = ig.lk - 1; i >= 0; i--)
+			for (int i = activeGroup.lk - 1; i >= 0; i--)
 			{
 				if (groups[i].Visible)
 				{
 					return groups[i];
 				}
 			}
-			return ig;
+			return activeGroup;
 		}
 
 		/// <summary>
-		/// Sets the border flags of fo and fr. Every border is drawn unless scrollLocation is RightBottom and
+		/// Sets the border flags of primaryHelper and secondaryHelper. Every border is drawn unless scrollLocation is RightBottom and
 		/// the appearance is Flat or PopUp, or the scroll-button style is Office2003. In that case
 		/// each side is chosen from z(), the button positions and the group count.
 		/// </summary>
@@ -292,19 +292,19 @@ namespace Janus.Windows.ButtonBar
 		{
 			VisualStyle vs = this.c(ThemedArea.ScrollButton);
 
-			if (il == ButtonBarOrientation.Vertical)
+			if (orientation == ButtonBarOrientation.Vertical)
 			{
                 if (scrollLocation == ScrollLocation.RightBottom)
                 {
-                    if ((this.ih == GroupAppearance.Flat) || (this.ih == GroupAppearance.PopUp) ||
+                    if ((this.groupAppearance == GroupAppearance.Flat) || (this.groupAppearance == GroupAppearance.PopUp) ||
                         vs == VisualStyle.Office2003)
                     {
                         BorderFlags bf = BorderFlags.Bottom;
 
-                        // Top border only when z() is None and fo is flush with gm.Top.
+                        // Top border only when z() is None and primaryHelper is flush with gm.Top.
                         if (z() == BorderStyle.None)
                         {
-                            if (fo.Bounds.Top == gm.Top)
+                            if (primaryHelper.Bounds.Top == gm.Top)
                             {
                                 bf = bf | BorderFlags.Top;
                             }
@@ -321,16 +321,16 @@ namespace Janus.Windows.ButtonBar
                             bf = bf | BorderFlags.Left;
                         }
 
-                        fo.qq = bf;
+                        primaryHelper.qq = bf;
 
                         bf = BorderFlags.Top;
                         if (z() != BorderStyle.Flat)
                         {
                             bf = bf | BorderFlags.Right;
                         }
-                        // Both branches add Bottom. It is left off only when fr reaches gm.Bottom
+                        // Both branches add Bottom. It is left off only when secondaryHelper reaches gm.Bottom
                         // and z() is Flat.
-                        if (this.fr.Bounds.Bottom != gm.Bottom)
+                        if (this.secondaryHelper.Bounds.Bottom != gm.Bottom)
                         {
                             bf |= BorderFlags.Bottom;
                         }
@@ -345,41 +345,41 @@ namespace Janus.Windows.ButtonBar
                         }
                         else
                         {
-                            // fr also gets a Left border when ig is the last visible group.
+                            // secondaryHelper also gets a Left border when activeGroup is the last visible group.
                             ButtonBarGroup lastGroup = p();
 
-                            if (this.ig == lastGroup)
+                            if (this.activeGroup == lastGroup)
                             {
                                 bf = bf | BorderFlags.Left;
                             }
                         }
 
-                        fr.qq = bf;
+                        secondaryHelper.qq = bf;
                     }
                     else
                     {
-                        fr.qq = BorderFlags.All;
-                        fo.qq = BorderFlags.All;
+                        secondaryHelper.qq = BorderFlags.All;
+                        primaryHelper.qq = BorderFlags.All;
                     }
                 }
                 else 
                 {
-                    fr.qq = BorderFlags.All;
-                    fo.qq = BorderFlags.All;
+                    secondaryHelper.qq = BorderFlags.All;
+                    primaryHelper.qq = BorderFlags.All;
                 }
 			}
             else
 			{
 				if (scrollLocation == ScrollLocation.RightBottom)
 				{
-					if ((this.ih == GroupAppearance.Flat) || (this.ih == GroupAppearance.PopUp) ||
+					if ((this.groupAppearance == GroupAppearance.Flat) || (this.groupAppearance == GroupAppearance.PopUp) ||
 						vs == VisualStyle.Office2003)
 					{
 						BorderFlags bf = BorderFlags.Right;
 
 						if (z() == BorderStyle.None)
 						{
-							if (fo.Bounds.Left == gm.Left)
+							if (primaryHelper.Bounds.Left == gm.Left)
 							{
 								bf = bf | BorderFlags.Left;
 							}
@@ -392,16 +392,16 @@ namespace Janus.Windows.ButtonBar
 
 						bf = bf | BorderFlags.Bottom;
 
-						fo.qq = bf;
+						primaryHelper.qq = bf;
 
 						bf = BorderFlags.Left;
 						if (z() != BorderStyle.Flat)
 						{
 							bf = bf | BorderFlags.Top;
 						}
-						// Right is left off only when fr ends at gm.Right and z() is Flat. In
+						// Right is left off only when secondaryHelper ends at gm.Right and z() is Flat. In
 						// horizontal mode both buttons always get Bottom.
-						if (this.fr.Bounds.Right != gm.Right)
+						if (this.secondaryHelper.Bounds.Right != gm.Right)
 						{
 							bf |= BorderFlags.Right;
 						}
@@ -412,18 +412,18 @@ namespace Janus.Windows.ButtonBar
 
 						bf = bf | BorderFlags.Bottom;
 
-						fr.qq = bf;
+						secondaryHelper.qq = bf;
 					}
 					else
 					{
-						fr.qq = BorderFlags.All;
-						fo.qq = BorderFlags.All;
+						secondaryHelper.qq = BorderFlags.All;
+						primaryHelper.qq = BorderFlags.All;
 					}
 				}
 				else
 				{
-					fr.qq = BorderFlags.All;
-					fo.qq = BorderFlags.All;
+					secondaryHelper.qq = BorderFlags.All;
+					primaryHelper.qq = BorderFlags.All;
 				}
 			}
 		}
@@ -432,7 +432,7 @@ namespace Janus.Windows.ButtonBar
 		private void d(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
 			// ji and gp are cleared on every pass. gp becomes true when a visible group has
-			// Container set. ji becomes true only when ig is the last visible group in RightBottom
+			// Container set. ji becomes true only when activeGroup is the last visible group in RightBottom
 			// mode.
 			try
 			{
@@ -454,7 +454,7 @@ namespace Janus.Windows.ButtonBar
 				int barWidth = System.Windows.Forms.SystemInformation.VerticalScrollBarWidth;
 
 				// Loop through groups and size them.
-				if (headerGroupVisible && ig != null)
+				if (headerGroupVisible && activeGroup != null)
 				{
 					int groupHeight;
 
@@ -496,9 +496,9 @@ namespace Janus.Windows.ButtonBar
 							// unless it is last, and leave later groups to b(graphics, baseStyle).
 							if (group.Selected && group.Index != (this.groups.Count - 1))
 							{
-								this.gn.X = this.gm.Left;
-								this.gn.Width = this.gm.Width;
-								this.gn.Y = group.Bounds.Bottom;
+								this.clientArea.X = this.gm.Left;
+								this.clientArea.Width = this.gm.Width;
+								this.clientArea.Y = group.Bounds.Bottom;
 
 								this.b(graphics, baseStyle);
 
@@ -523,43 +523,43 @@ namespace Janus.Windows.ButtonBar
 				}
                 else {
 
-                    this.gn = this.gm;
+                    this.clientArea = this.gm;
                     foreach (ButtonBarGroup group in this.groups)
                     {
                         group.a(Rectangle.Empty);
                     }
 
-                    this.fr.a(baseStyle);
-                    this.fo.a(baseStyle);
+                    this.secondaryHelper.a(baseStyle);
+                    this.primaryHelper.a(baseStyle);
 
-                    // RightBottom puts both buttons flush with gn's right edge, fo at the top and
-                    // fr at the bottom. Otherwise they are inset 5 px from the right, fo 6 px down
-                    // and fr 5 px up. With gn.Bottom 300 and arrowHeight 17, fr.Y is 278.
+                    // RightBottom puts both buttons flush with clientArea's right edge, primaryHelper at the top and
+                    // secondaryHelper at the bottom. Otherwise they are inset 5 px from the right, primaryHelper 6 px down
+                    // and secondaryHelper 5 px up. With clientArea.Bottom 300 and arrowHeight 17, secondaryHelper.Y is 278.
                     if (scrollLocation == ScrollLocation.RightBottom)
                     {
-                        this.fo.Location = new Point(this.gn.Right - barWidth, this.gn.Top);
-                        this.fo.Size = new Size(barWidth, arrowHeight);
-                        this.fr.Location = new Point(this.gn.Right - barWidth, this.gn.Bottom - arrowHeight);
-                        this.fr.Size = new Size(barWidth, arrowHeight);
+                        this.primaryHelper.Location = new Point(this.clientArea.Right - barWidth, this.clientArea.Top);
+                        this.primaryHelper.Size = new Size(barWidth, arrowHeight);
+                        this.secondaryHelper.Location = new Point(this.clientArea.Right - barWidth, this.clientArea.Bottom - arrowHeight);
+                        this.secondaryHelper.Size = new Size(barWidth, arrowHeight);
                     }
                     else
                     {
-                        this.fo.Location = new Point(this.gn.Right - (barWidth + 5), this.gn.Top + 6);
-                        this.fo.Size = new Size(barWidth, arrowHeight);
-                        this.fr.Location = new Point(this.gn.Right - (barWidth + 5), this.gn.Bottom - (arrowHeight + 5));
-                        this.fr.Size = new Size(barWidth, arrowHeight);
+                        this.primaryHelper.Location = new Point(this.clientArea.Right - (barWidth + 5), this.clientArea.Top + 6);
+                        this.primaryHelper.Size = new Size(barWidth, arrowHeight);
+                        this.secondaryHelper.Location = new Point(this.clientArea.Right - (barWidth + 5), this.clientArea.Bottom - (arrowHeight + 5));
+                        this.secondaryHelper.Size = new Size(barWidth, arrowHeight);
                     }
 
                     this.r();
 
-                    if (this.ig != null)
+                    if (this.activeGroup != null)
                     {
-                        if (this.ig.md == true)
+                        if (this.activeGroup.md == true)
                         {
-                            if (this.ig.ContainerControl != null)
+                            if (this.activeGroup.ContainerControl != null)
                             {
-                                this.ig.ContainerControl.Bounds = this.gn;
-                                this.ig.ContainerControl.Visible = true;
+                                this.activeGroup.ContainerControl.Bounds = this.clientArea;
+                                this.activeGroup.ContainerControl.Visible = true;
                             }
                         }
                     }
@@ -567,38 +567,38 @@ namespace Janus.Windows.ButtonBar
                     return;
                 }
 
-                // The header loses its own height from its width, and fo is drawn as a square at
-                // its right end. A 200 x 24 header becomes 176 wide, with fo at x 176.
+                // The header loses its own height from its width, and primaryHelper is drawn as a square at
+                // its right end. A 200 x 24 header becomes 176 wide, with primaryHelper at x 176.
                 if (scrollLocation == ScrollLocation.RightBottom)
                 {
                     // Layout scroll buttons
-                    Rectangle bounds = ig.Bounds;
+                    Rectangle bounds = activeGroup.Bounds;
                     int buttonSize = bounds.Height;
 
                     bounds.Width = bounds.Width - buttonSize;
 
-                    ig.a(bounds);
+                    activeGroup.a(bounds);
 
-                    fo.Location = new Point(ig.Bounds.Right, ig.Bounds.Top);
-                    fo.Size = new Size(buttonSize, buttonSize);
-                    fo.a(baseStyle.a(ig.FormatStyle));
+                    primaryHelper.Location = new Point(activeGroup.Bounds.Right, activeGroup.Bounds.Top);
+                    primaryHelper.Size = new Size(buttonSize, buttonSize);
+                    primaryHelper.a(baseStyle.a(activeGroup.FormatStyle));
 
                     ButtonBarGroup nextGroup = p();
 
-                    if (ig == nextGroup) // Is this group the last visible group
+                    if (activeGroup == nextGroup) // Is this group the last visible group
                     {
                         ji = true;
-                        gn.X = this.gm.Left;
-                        gn.Width = this.gm.Width;
-                        gn.Y = ig.Bounds.Bottom;
-                        // gn stops one button above gm.Bottom so fr fits below it. With gm.Bottom
-                        // 400, gn.Top 100 and a 24 px button, gn.Height is 276 and fr sits at y
+                        clientArea.X = this.gm.Left;
+                        clientArea.Width = this.gm.Width;
+                        clientArea.Y = activeGroup.Bounds.Bottom;
+                        // clientArea stops one button above gm.Bottom so secondaryHelper fits below it. With gm.Bottom
+                        // 400, clientArea.Top 100 and a 24 px button, clientArea.Height is 276 and secondaryHelper sits at y
                         // 376.
-                        gn.Height = gm.Bottom - gn.Top - buttonSize;
+                        clientArea.Height = gm.Bottom - clientArea.Top - buttonSize;
 
-                        fr.Location = new Point(this.fo.Left, gn.Bottom);
-                        fr.Size = new Size(buttonSize, buttonSize);
-                        fr.a(fo.g());
+                        secondaryHelper.Location = new Point(this.primaryHelper.Left, clientArea.Bottom);
+                        secondaryHelper.Size = new Size(buttonSize, buttonSize);
+                        secondaryHelper.a(primaryHelper.g());
                     }
                     else
                     {
@@ -608,50 +608,50 @@ namespace Janus.Windows.ButtonBar
 
                         nextGroup.a(bounds);
 
-                        fr.Location = new Point(nextGroup.Bounds.Right, gn.Bottom);
-                        fr.Size = new Size(buttonSize, buttonSize);
-                        fr.a(baseStyle.a(this.Groups[this.ig.Index].FormatStyle));
+                        secondaryHelper.Location = new Point(nextGroup.Bounds.Right, clientArea.Bottom);
+                        secondaryHelper.Size = new Size(buttonSize, buttonSize);
+                        secondaryHelper.a(baseStyle.a(this.Groups[this.activeGroup.Index].FormatStyle));
                     }
                 }
                 else
                 {
                     ButtonBarGroup lastGroup = p();
 
-                    if (ig == lastGroup) // Is this group the last visible group
+                    if (activeGroup == lastGroup) // Is this group the last visible group
                     {
-                        this.gn.X = this.gm.Left;
-                        this.gn.Width = this.gm.Width;
-                        this.gn.Y = top;
-                        this.gn.Height = this.gm.Bottom - this.gn.Top;
+                        this.clientArea.X = this.gm.Left;
+                        this.clientArea.Width = this.gm.Width;
+                        this.clientArea.Y = top;
+                        this.clientArea.Height = this.gm.Bottom - this.clientArea.Top;
                     }
 
-                    this.fo.Location = new Point(gn.Right - (barWidth + 5), gn.Top + 6);
-                    this.fo.Size = new Size(barWidth, arrowHeight);
+                    this.primaryHelper.Location = new Point(clientArea.Right - (barWidth + 5), clientArea.Top + 6);
+                    this.primaryHelper.Size = new Size(barWidth, arrowHeight);
 
-                    this.fr.Location = new Point(gn.Right - (barWidth + 5), gn.Bottom - (arrowHeight + 5));
-                    this.fr.Size = new Size(barWidth, arrowHeight);
+                    this.secondaryHelper.Location = new Point(clientArea.Right - (barWidth + 5), clientArea.Bottom - (arrowHeight + 5));
+                    this.secondaryHelper.Size = new Size(barWidth, arrowHeight);
 
-                    fr.a(baseStyle);
-                    fo.a(baseStyle);
+                    secondaryHelper.a(baseStyle);
+                    primaryHelper.a(baseStyle);
                     
                 }
 
                 
-                // The layout loop hid the containers of the groups it placed. ig's container is
-                // shown again here and given gn's bounds.
-                if (ig != null)
+                // The layout loop hid the containers of the groups it placed. activeGroup's container is
+                // shown again here and given clientArea's bounds.
+                if (activeGroup != null)
                 {
-                    if (ig.md == true)
+                    if (activeGroup.md == true)
                     {
-                        if (ig.ContainerControl != null)
+                        if (activeGroup.ContainerControl != null)
                         {
-                            ig.ContainerControl.Bounds = gn;
-                            ig.ContainerControl.Visible = true;
+                            activeGroup.ContainerControl.Bounds = clientArea;
+                            activeGroup.ContainerControl.Visible = true;
                         }
                     }
                 }
 
-                // r runs last because it reads fo.Bounds and fr.Bounds, which must already be
+                // r runs last because it reads primaryHelper.Bounds and secondaryHelper.Bounds, which must already be
                 // final.
                 r();
 
@@ -669,23 +669,23 @@ namespace Janus.Windows.ButtonBar
 		// Return item at location or null.
 		private ButtonBarItem a(int x, int y)
 		{
-			// Only ig's items inside gn are tested. In LargeIcons view, the rectangle from b()
+			// Only activeGroup's items inside clientArea are tested. In LargeIcons view, the rectangle from b()
 			// grown by 2 px above and below also counts as a hit.
-			if (ig == null)
+			if (activeGroup == null)
 			{
 				return null;
 			}
 
 			// Determine item from location.
-			if (this.gn.Contains(x, y))
+			if (this.clientArea.Contains(x, y))
 			{
-				foreach (ButtonBarItem item in ig.Items)
+				foreach (ButtonBarItem item in activeGroup.Items)
 				{
 					if (item.c().Contains(x, y))
 					{
 						return item;
 					}
-					else if (ig.View == ButtonBarView.LargeIcons)
+					else if (activeGroup.View == ButtonBarView.LargeIcons)
 					{
 						Rectangle bounds = item.b();
 						bounds.Inflate(0, 2);
@@ -726,7 +726,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="e">Provides data related to the drag event such as the screen coordinates of the mouse position, the data being dragged, and its format, the current state of the SHIFT, CTRL, and ALT keys.</param>
 		protected override void OnDragDrop(DragEventArgs e)
 		{
-			if (hd || (ig.Container && hw != null))
+			if (hd || (activeGroup.Container && dragItem != null))
 			{
 				base.OnDragDrop(e);
 				return;
@@ -752,25 +752,25 @@ namespace Janus.Windows.ButtonBar
 				middle = false;
 			}
 
-			if (il == ButtonBarOrientation.Horizontal && ig.View == ButtonBarView.LargeIcons && hx != null)
+			if (orientation == ButtonBarOrientation.Horizontal && activeGroup.View == ButtonBarView.LargeIcons && hx != null)
 			{
 				middle = false;
-				if (hw.ms < hx.ms)
+				if (dragItem.ms < hx.ms)
 				{
 					hx = b(hx.ms);
 				}
 			}
 
-			if (hw != null)
+			if (dragItem != null)
 			{
 				this.a(null, (ButtonBarItem)null);
-				ButtonBarItem oldItem = i(ig);
+				ButtonBarItem oldItem = i(activeGroup);
 
-				if (gn.Contains(point))
+				if (clientArea.Contains(point))
 				{
 					ButtonBarItem targetItem = a(point.X, point.Y);
 					// Dropping an item on itself leaves the order unchanged.
-					if (targetItem == hw)
+					if (targetItem == dragItem)
 					{
 						base.OnDragDrop(e);
 						return;
@@ -778,15 +778,15 @@ namespace Janus.Windows.ButtonBar
 
 					if (targetItem != null)
 					{
-						int drag = hw.ms;
+						int drag = dragItem.ms;
 						int drop2 = hx.ms;
 						int drop = targetItem.ms;
 
-						ButtonBarGroup sourceGroup = hw.mp.a();
+						ButtonBarGroup sourceGroup = dragItem.mp.a();
 
-						// Removing hw shifts every later item down by one, so a forward move in
+						// Removing dragItem shifts every later item down by one, so a forward move in
 						// the same group targets drop - 1. Example: moving index 2 onto index 5
-						// removes 2, and inserting at 4 puts hw just before the target item.
+						// removes 2, and inserting at 4 puts dragItem just before the target item.
 						if (drop > drag)
 						{
 							if (middle && targetItem.mp.a() == sourceGroup)
@@ -795,34 +795,34 @@ namespace Janus.Windows.ButtonBar
 							}
 						}
 
-						// hw is removed before inserting, so drop and drop + 1 index into the list
+						// dragItem is removed before inserting, so drop and drop + 1 index into the list
 						// without it.
-						sourceGroup.Items.Remove(hw);
+						sourceGroup.Items.Remove(dragItem);
 
-						if (sourceGroup == ig)
+						if (sourceGroup == activeGroup)
 						{
 							if ((targetItem == oldItem) && middle != false)
 							{
-								// When the target is i(ig), hb decides whether hw goes after the
+								// When the target is i(activeGroup), hb decides whether dragItem goes after the
 								// target (drop + 1) or before it.
 								if (hb == false)
 								{
-									ig.Items.Insert(drop, hw);
+									activeGroup.Items.Insert(drop, dragItem);
 								}
 								else
 								{
-									ig.Items.Insert(drop + 1, hw);
+									activeGroup.Items.Insert(drop + 1, dragItem);
 								}
 							}
 							else
 							{
-								ig.Items.Insert(drop, hw);
+								activeGroup.Items.Insert(drop, dragItem);
 							}
 
 							if (targetItem == this.hx)
 							{
-								this.hx = hw;
-								if (il == ButtonBarOrientation.Vertical)
+								this.hx = dragItem;
+								if (orientation == ButtonBarOrientation.Vertical)
 								{
 									this.hx.h(targetItem.c().Top);
 								}
@@ -831,18 +831,18 @@ namespace Janus.Windows.ButtonBar
 									this.hx.g(targetItem.c().Left);
 								}
 							}
-							else if (hw == hx)
+							else if (dragItem == hx)
 							{
 								// drop2 was read before the remove and insert, so hx becomes
 								// whatever item now sits at hx's old index.
-								hx = ig.Items[drop2];
-								if (il == ButtonBarOrientation.Vertical)
+								hx = activeGroup.Items[drop2];
+								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.hx.h(this.hw.c().Top);
+									this.hx.h(this.dragItem.c().Top);
 								}
 								else
 								{
-									this.hx.g(this.hw.c().Left);
+									this.hx.g(this.dragItem.c().Left);
 								}
 							}
 						}
@@ -850,17 +850,17 @@ namespace Janus.Windows.ButtonBar
 						{
 							if (targetItem.ms == oldItem.ms && hb == true)
 							{
-								ig.Items.Insert(drop + 1, hw);
+								activeGroup.Items.Insert(drop + 1, dragItem);
 								this.hb = false;
 							}
 							else
 							{
-								ig.Items.Insert(drop, hw);
+								activeGroup.Items.Insert(drop, dragItem);
 							}
 							if (targetItem == hx)
 							{
-								hx = ig.Items[drop2];
-								if (il == ButtonBarOrientation.Vertical)
+								hx = activeGroup.Items[drop2];
+								if (orientation == ButtonBarOrientation.Vertical)
 								{
 									this.hx.h(targetItem.c().Top);
 								}
@@ -873,14 +873,14 @@ namespace Janus.Windows.ButtonBar
 					}
 					else
 					{
-						// Dropping inside gn but not on an item appends hw to the end of ig's
+						// Dropping inside clientArea but not on an item appends dragItem to the end of activeGroup's
 						// items and clears hx.
 						this.hx = null;
 
-						ButtonBarGroup sourceGroup = this.hw.mp.a();
-						sourceGroup.Items.Remove(this.hw);
+						ButtonBarGroup sourceGroup = this.dragItem.mp.a();
+						sourceGroup.Items.Remove(this.dragItem);
 
-						ig.Items.Add(this.hw);
+						activeGroup.Items.Add(this.dragItem);
 					}
 
 					if (this.gy != -1)
@@ -1109,23 +1109,23 @@ namespace Janus.Windows.ButtonBar
 			{
 				try
 				{
-					// The item counts as disabled when it, the control or ig is disabled.
+					// The item counts as disabled when it, the control or activeGroup is disabled.
 					// LargeIcons reads largeImageList with the large indexes and defaultItemLargeImageIndex as default; other views
 					// read smallImageList with the small indexes and defaultItemSmallImageIndex.
-					if (!item.Enabled || !this.Enabled || !this.ig.Enabled)
+					if (!item.Enabled || !this.Enabled || !this.activeGroup.Enabled)
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
+						if (this.activeGroup.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
 						{
 							return item.LargeImageDisabledIndex;
 						}
-						else if (this.ig.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
+						else if (this.activeGroup.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
 						{
 							return item.SmallImageDisabledIndex;
 						}
 					}
 					else if (item.nk == ItemState.Focus || item.nk == ItemState.SelectedFocus)
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons)
+						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
 							if (this.largeImageList != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.largeImageList.Images.Count)
 							{
@@ -1138,7 +1138,7 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 
-					if (this.ig.View == ButtonBarView.LargeIcons)
+					if (this.activeGroup.View == ButtonBarView.LargeIcons)
 					{
 						if (this.largeImageList != null)
 						{
@@ -1182,20 +1182,20 @@ namespace Janus.Windows.ButtonBar
 			}
 			try
 			{
-				if (!item.Enabled || !this.Enabled || !this.ig.Enabled)
+				if (!item.Enabled || !this.Enabled || !this.activeGroup.Enabled)
 				{
-					if (this.ig.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
+					if (this.activeGroup.View == ButtonBarView.LargeIcons && this.largeImageList != null && item.LargeImageDisabledIndex >= 0 && item.LargeImageDisabledIndex < this.largeImageList.Images.Count)
 					{
 						return this.largeImageList.Images[item.LargeImageDisabledIndex];
 					}
-					else if (this.ig.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
+					else if (this.activeGroup.View == ButtonBarView.SmallIcons && this.smallImageList != null && item.SmallImageDisabledIndex >= 0 && item.SmallImageDisabledIndex < this.smallImageList.Images.Count)
 					{
 						return this.smallImageList.Images[item.SmallImageDisabledIndex];
 					}
 				}
 				else if (item.nk == ItemState.Focus || item.nk == ItemState.SelectedFocus)
 				{
-					if (this.ig.View == ButtonBarView.LargeIcons)
+					if (this.activeGroup.View == ButtonBarView.LargeIcons)
 					{
 						if (this.largeImageList != null && item.LargeImageFocusIndex >= 0 && item.LargeImageFocusIndex < this.largeImageList.Images.Count)
 						{
@@ -1208,7 +1208,7 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				if (this.ig.View == ButtonBarView.LargeIcons)
+				if (this.activeGroup.View == ButtonBarView.LargeIcons)
 				{
 					if (this.largeImageList != null)
 					{
@@ -1295,21 +1295,21 @@ namespace Janus.Windows.ButtonBar
 
 			// In horizontal LargeIcons view the line is vertical, so positions are X values;
 			// otherwise they are Y values.
-			if (this.il == ButtonBarOrientation.Horizontal && this.ig.View == ButtonBarView.LargeIcons)
+			if (this.orientation == ButtonBarOrientation.Horizontal && this.activeGroup.View == ButtonBarView.LargeIcons)
 			{
 				noHorzo = true;
 			}
 
-			// When hx is at index and hb is false, the line sits 8 px inside gn's leading edge.
+			// When hx is at index and hb is false, the line sits 8 px inside clientArea's leading edge.
 			if (index == hx.ms && !hb)
 			{
 				if (!noHorzo)
 				{
-					position = gn.Top + 8;
+					position = clientArea.Top + 8;
 				}
 				else
 				{
-					position = gn.Left + 8;
+					position = clientArea.Left + 8;
 				}
 			}
 			else if (index != -1)
@@ -1318,16 +1318,16 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!hb)
 					{
-						Rectangle bounds = this.ig.Items[index].c();
+						Rectangle bounds = this.activeGroup.Items[index].c();
 
 						position = bounds.Top;
 						// SmallIcons narrows the line to the item's width minus 3 px on each side.
 						// Horizontal SmallIcons draws it 3 px above the item's bottom.
-						if (this.ig.View == ButtonBarView.SmallIcons)
+						if (this.activeGroup.View == ButtonBarView.SmallIcons)
 						{
 							this.gv = bounds.Left + 3;
 							this.gw = bounds.Right - 3;
-							if (il == ButtonBarOrientation.Horizontal)
+							if (orientation == ButtonBarOrientation.Horizontal)
 							{
 								position = bounds.Bottom - 3;
 							}
@@ -1336,13 +1336,13 @@ namespace Janus.Windows.ButtonBar
 					}
 					else
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons)
+						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.ig.Items[index].b().Bottom;
+							position = this.activeGroup.Items[index].b().Bottom;
 						}
 						else
 						{
-							Rectangle bounds = this.ig.Items[index].c();
+							Rectangle bounds = this.activeGroup.Items[index].c();
 							position = bounds.Bottom;
 
 							this.gv = bounds.Left + 3;
@@ -1354,24 +1354,24 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!hb)
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons)
+						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.ig.Items[index].b().Left - 3;
+							position = this.activeGroup.Items[index].b().Left - 3;
 						}
 						else
 						{
-							position = this.ig.Items[index].c().Left - 3;
+							position = this.activeGroup.Items[index].c().Left - 3;
 						}
 					}
 					else
 					{
-						if (this.ig.View == ButtonBarView.LargeIcons)
+						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.ig.Items[index].b().Right;
+							position = this.activeGroup.Items[index].b().Right;
 						}
 						else
 						{
-							position = this.ig.Items[index].c().Right;
+							position = this.activeGroup.Items[index].c().Right;
 						}
 					}
 				}
@@ -1381,21 +1381,21 @@ namespace Janus.Windows.ButtonBar
 				if (!noHorzo)
 				{
 					// The erased strip is 20 px, starting 8 px before gu, and gu is clamped so the
-					// strip never starts before gn. With gn.Top 100 and gu 103, the strip covers
+					// strip never starts before clientArea. With clientArea.Top 100 and gu 103, the strip covers
 					// 100 to 120.
-					if (this.gu - 8 < this.gn.Top)
+					if (this.gu - 8 < this.clientArea.Top)
 					{
-						this.gu = this.gn.Top + 8;
+						this.gu = this.clientArea.Top + 8;
 					}
-					this.Invalidate(new System.Drawing.Rectangle(this.gn.Left, this.gu - 8, this.gn.Width, 20));
+					this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.gu - 8, this.clientArea.Width, 20));
 				}
 				else
 				{
-					if (this.gu - 8 < this.gn.Left)
+					if (this.gu - 8 < this.clientArea.Left)
 					{
-						this.gu = this.gn.Left + 8;
+						this.gu = this.clientArea.Left + 8;
 					}
-					this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.gn.Top, 20, this.gn.Height));
+					this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.clientArea.Top, 20, this.clientArea.Height));
 				}
 				this.gu = -1;
 				return;
@@ -1410,19 +1410,19 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!noHorzo)
 					{
-						if (this.gu - 8 < this.gn.Top)
+						if (this.gu - 8 < this.clientArea.Top)
 						{
-							this.gu = this.gn.Top + 8;
+							this.gu = this.clientArea.Top + 8;
 						}
-						this.Invalidate(new System.Drawing.Rectangle(this.gn.Left, this.gu - 8, this.gn.Width, 20));
+						this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.gu - 8, this.clientArea.Width, 20));
 					}
 					else
 					{
-						if (this.gu - 8 < this.gn.Left)
+						if (this.gu - 8 < this.clientArea.Left)
 						{
-							this.gu = this.gn.Left + 8;
+							this.gu = this.clientArea.Left + 8;
 						}
-						this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.gn.Top, 20, this.gn.Height));
+						this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.clientArea.Top, 20, this.clientArea.Height));
 					}
 					this.gu = -1;
 					return;

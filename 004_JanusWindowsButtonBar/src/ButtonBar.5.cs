@@ -54,13 +54,13 @@ namespace Janus.Windows.ButtonBar
 			Rectangle bounds;
 			if (gx != -1)
 			{
-				bounds = ig.Items[gx].c();
+				bounds = activeGroup.Items[gx].c();
 				if (!a(ThemedArea.Items))
 				{
 					// The width is clipped so the inverted rectangle stops at the right edge of
-					// gn.
-					if (bounds.Right > gn.Right)
-						bounds.Width = gn.Right - bounds.Left;
+					// clientArea.
+					if (bounds.Right > clientArea.Right)
+						bounds.Width = clientArea.Right - bounds.Left;
 					this.a(graphics, bounds);
 				}
 				else
@@ -79,8 +79,8 @@ namespace Janus.Windows.ButtonBar
 			}
 			gx = item.ms;
 			bounds = item.c();
-			if (bounds.Right > gn.Right)
-				bounds.Width = gn.Right - bounds.Left;
+			if (bounds.Right > clientArea.Right)
+				bounds.Width = clientArea.Right - bounds.Left;
 			this.a(graphics, bounds);
 		}
 
@@ -88,9 +88,9 @@ namespace Janus.Windows.ButtonBar
 		{
 			// The brush is created on first use at alpha 100 over the highlight colour. t()
 			// disposes it.
-			if (gz == null)
-				gz = new SolidBrush(Color.FromArgb(100, SystemColors.Highlight));
-			return gz;
+			if (customSelectedItemBrush == null)
+				customSelectedItemBrush = new SolidBrush(Color.FromArgb(100, SystemColors.Highlight));
+			return customSelectedItemBrush;
 		}
 
 		/// <summary>
@@ -98,17 +98,17 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private void t()
 		{
-			if (gz != null)
+			if (customSelectedItemBrush != null)
 			{
-				gz.Dispose();
-				gz = null;
+				customSelectedItemBrush.Dispose();
+				customSelectedItemBrush = null;
 			}
 			hb = false;
 			gy = -1;
 			gu = -1;
 			ha = true;
 			ib = null;
-			hw = null;
+			dragItem = null;
 			if (selectedItem != null && !gg)
 				selectedItem.nk = ItemState.Normal;
 			Invalidate();
@@ -145,21 +145,21 @@ namespace Janus.Windows.ButtonBar
 				return;
 			if (gu != -1)
 			{
-				ButtonBarItem lastItem = i(ig);
-				if (il == ButtonBarOrientation.Horizontal && (ig.View == ButtonBarView.LargeIcons || lastItem == null))
+				ButtonBarItem lastItem = i(activeGroup);
+				if (orientation == ButtonBarOrientation.Horizontal && (activeGroup.View == ButtonBarView.LargeIcons || lastItem == null))
 				{
 					// The marker strip is 15 px wide and centred on gu (gu-8 to gu+6). gu is
-					// clamped so the strip never starts before gn, so gu = gn.Left+3 becomes
-					// gn.Left+8.
-					if (gu - 8 < gn.Left)
-						gu = gn.Left + 8;
-					Invalidate(new Rectangle(gu - 8, gn.Top, 15, gn.Height));
+					// clamped so the strip never starts before clientArea, so gu = clientArea.Left+3 becomes
+					// clientArea.Left+8.
+					if (gu - 8 < clientArea.Left)
+						gu = clientArea.Left + 8;
+					Invalidate(new Rectangle(gu - 8, clientArea.Top, 15, clientArea.Height));
 				}
 				else
 				{
-					if (gu - 8 < gn.Top)
-						gu = gn.Top + 8;
-					Invalidate(new Rectangle(gn.Left, gu - 8, gn.Width, 15));
+					if (gu - 8 < clientArea.Top)
+						gu = clientArea.Top + 8;
+					Invalidate(new Rectangle(clientArea.Left, gu - 8, clientArea.Width, 15));
 				}
 				gu = -1;
 			}
@@ -167,10 +167,10 @@ namespace Janus.Windows.ButtonBar
 				this.a(null, (ButtonBarItem)null);
 			if (gy != -1)
 				this.a(null, (ButtonBarGroup)null);
-			if (fn.Enabled)
+			if (timer.Enabled)
 			{
-				fn.Stop();
-				fn.Dispose();
+				timer.Stop();
+				timer.Dispose();
 				gb = false;
 				gc = false;
 				ge = false;
@@ -181,21 +181,21 @@ namespace Janus.Windows.ButtonBar
 
 		private int c(int x, int y)
 		{
-			if (il == ButtonBarOrientation.Vertical)
+			if (orientation == ButtonBarOrientation.Vertical)
 			{
 				// The far edge is tested first. The result is 2 within 10 px of the far edge when
-				// fr can scroll, 1 within 10 px of the near edge when fo can scroll, and -1
+				// secondaryHelper can scroll, 1 within 10 px of the near edge when primaryHelper can scroll, and -1
 				// otherwise.
-				if (y + 10 >= gn.Bottom && fr.c())
+				if (y + 10 >= clientArea.Bottom && secondaryHelper.c())
 					return 2;
-				if (y - 10 <= gn.Top && fo.c())
+				if (y - 10 <= clientArea.Top && primaryHelper.c())
 					return 1;
 			}
 			else
 			{
-				if (x + 10 >= gn.Right && fr.c())
+				if (x + 10 >= clientArea.Right && secondaryHelper.c())
 					return 2;
-				if (x - 10 <= gn.Left && fo.c())
+				if (x - 10 <= clientArea.Left && primaryHelper.c())
 					return 1;
 			}
 			return -1;
@@ -213,12 +213,12 @@ namespace Janus.Windows.ButtonBar
 			if (dragAppearance == DragMode.AutomaticNoMove || hd)
 				return;
 			Point point = new Point(x, y);
-			if (!gn.Contains(point))
+			if (!clientArea.Contains(point))
 			{
-				if (gb && fn.Enabled)
+				if (gb && timer.Enabled)
 				{
-					fn.Stop();
-					fn.Dispose();
+					timer.Stop();
+					timer.Dispose();
 					gb = false;
 					gc = false;
 					ge = false;
@@ -228,18 +228,18 @@ namespace Janus.Windows.ButtonBar
 				ButtonBarGroup targetGroup = this.b(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
 				this.a(graphics, (ButtonBarItem)null);
-				if (hw != null && dragAppearance == DragMode.Automatic)
+				if (dragItem != null && dragAppearance == DragMode.Automatic)
 				{
-					if (!Object.ReferenceEquals(targetGroup, ig) && targetGroup != null)
+					if (!Object.ReferenceEquals(targetGroup, activeGroup) && targetGroup != null)
 					{
 						if (gy != targetGroup.lk)
 							this.a(graphics, targetGroup);
 						// Hovering over another group for 400 ms switches to it while dragging an
 						// item. Auto-scroll below uses a faster 100 ms tick.
-						fn.Interval = 400;
+						timer.Interval = 400;
 						gh = targetGroup;
 						gc = true;
-						fn.Start();
+						timer.Start();
 					}
 				}
 				else if (ib != null && !Object.ReferenceEquals(ib, targetGroup) && targetGroup != null)
@@ -253,13 +253,13 @@ namespace Janus.Windows.ButtonBar
 				graphics = null;
 				return;
 			}
-			if (hw != null && !ig.Container)
+			if (dragItem != null && !activeGroup.Container)
 			{
-				if (fn.Enabled && gc)
+				if (timer.Enabled && gc)
 				{
 					this.a(null, (ButtonBarItem)null);
-					fn.Stop();
-					fn.Dispose();
+					timer.Stop();
+					timer.Dispose();
 					gb = false;
 					gc = false;
 					ge = false;
@@ -269,43 +269,43 @@ namespace Janus.Windows.ButtonBar
 				int scrollDirection = c(point.X, point.Y);
 				if (scrollDirection == 2)
 				{
-					if (!fn.Enabled)
+					if (!timer.Enabled)
 					{
 						this.a(null, (ButtonBarItem)null);
-						fn.Interval = 100;
+						timer.Interval = 100;
 						ge = true;
 						gb = true;
-						fn.Start();
+						timer.Start();
 					}
 				}
 				else if (scrollDirection == 1)
 				{
-					if (!fn.Enabled)
+					if (!timer.Enabled)
 					{
 						this.a(null, (ButtonBarItem)null);
-						fn.Interval = 100;
+						timer.Interval = 100;
 						gd = true;
 						gb = true;
-						fn.Start();
+						timer.Start();
 					}
 				}
-				else if (fn.Enabled)
+				else if (timer.Enabled)
 				{
 					gb = false;
 					gc = false;
 					ge = false;
 					gd = false;
-					fn.Stop();
-					fn.Dispose();
+					timer.Stop();
+					timer.Dispose();
 				}
 				ButtonBarItem targetItem = this.a(point.X, point.Y);
-				ButtonBarItem lastItem = this.i(ig);
+				ButtonBarItem lastItem = this.i(activeGroup);
 				// When no item is under the point, the last item counts as the target only when
 				// the point lies past its end. Gaps between items give no target.
 				if (targetItem == null && lastItem != null)
 				{
 					targetItem = lastItem;
-					if (il == ButtonBarOrientation.Vertical)
+					if (orientation == ButtonBarOrientation.Vertical)
 					{
 						if (point.Y < targetItem.b().Bottom)
 							targetItem = null;
@@ -313,36 +313,36 @@ namespace Janus.Windows.ButtonBar
 					else
 					{
 						int right = targetItem.b().Right;
-						if (ig.View == ButtonBarView.SmallIcons)
+						if (activeGroup.View == ButtonBarView.SmallIcons)
 							right = targetItem.c().Right;
 						if (point.X < right)
 							targetItem = null;
 					}
 				}
 				Graphics graphics = CreateGraphics();
-				if (gy != ig.lk)
-					this.a(graphics, ig);
-				if (targetItem != null && !Object.ReferenceEquals(targetItem, hw))
+				if (gy != activeGroup.lk)
+					this.a(graphics, activeGroup);
+				if (targetItem != null && !Object.ReferenceEquals(targetItem, dragItem))
 				{
 					int bottom = targetItem.b().Bottom;
-					if (ig.View == ButtonBarView.SmallIcons || selectionArea == SelectionArea.FullItem)
+					if (activeGroup.View == ButtonBarView.SmallIcons || selectionArea == SelectionArea.FullItem)
 						bottom = targetItem.c().Bottom;
 					if (gf == DragStyle.InvertedRect)
 					{
 						if (targetItem.ms != gx)
 							this.a(graphics, targetItem);
 					}
-					else if (bottom <= gn.Bottom)
+					else if (bottom <= clientArea.Bottom)
 					{
 						int index = targetItem.ms;
 						// Dropping an item straight after itself in its own group changes nothing.
 						// No marker is drawn then unless the target is the last item, where the
 						// drop goes after it.
-						if (index != hw.ms + 1 || !Object.ReferenceEquals(ig, hw.mp.a()))
+						if (index != dragItem.ms + 1 || !Object.ReferenceEquals(activeGroup, dragItem.mp.a()))
 						{
 							if (Object.ReferenceEquals(targetItem, lastItem))
 							{
-								if (il == ButtonBarOrientation.Vertical)
+								if (orientation == ButtonBarOrientation.Vertical)
 								{
 									// The upper half of the last item inserts before it (hb
 									// false), and the lower half inserts after it (hb true). For
@@ -409,10 +409,10 @@ namespace Janus.Windows.ButtonBar
 		private Boolean e(int x, int y)
 		{
 			Size dragSize = SystemInformation.DragSize;
-			// This is a box twice the system drag size, centred on the press point. Both hm and
+			// This is a box twice the system drag size, centred on the press point. Both mouseDownPoint and
 			// the point tested are screen coordinates from Cursor.Position. A drag starts only
 			// once the cursor leaves the box.
-			Rectangle dragBounds = new Rectangle(hm.X - dragSize.Width, hm.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
+			Rectangle dragBounds = new Rectangle(mouseDownPoint.X - dragSize.Width, mouseDownPoint.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
 			if (!dragBounds.Contains(x, y))
 				return true;
 			return false;
@@ -428,10 +428,10 @@ namespace Janus.Windows.ButtonBar
 		{
 			// When the drag finishes or is cancelled, the dragged item returns to Normal. The
 			// exception is when it is the selected item and gg keeps it shown as selected.
-			if (e.Action != DragAction.Continue && hw != null)
+			if (e.Action != DragAction.Continue && dragItem != null)
 			{
-				if (!Object.ReferenceEquals(hw, selectedItem) || !gg)
-					hw.nk = ItemState.Normal;
+				if (!Object.ReferenceEquals(dragItem, selectedItem) || !gg)
+					dragItem.nk = ItemState.Normal;
 				hl = null;
 				return;
 			}
@@ -502,16 +502,16 @@ namespace Janus.Windows.ButtonBar
 			base.OnEnabledChanged(e);
 			if (Enabled)
 			{
-				fr.a(fr.c());
-				fo.a(fo.c());
+				secondaryHelper.a(secondaryHelper.c());
+				primaryHelper.a(primaryHelper.c());
 			}
 			else
 			{
 				// The scroll states are saved before both scroll controls are turned off.
-				hf = fr.c();
-				he = fo.c();
-				fr.a(false);
-				fo.a(false);
+				hf = secondaryHelper.c();
+				he = primaryHelper.c();
+				secondaryHelper.a(false);
+				primaryHelper.a(false);
 			}
 			D();
 		}
@@ -547,24 +547,24 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnMouseMove(MouseEventArgs e)
 		{
 			base.OnMouseMove(e);
-			// Dragging needs the left button, a press recorded in hm, and a DragMode other than
+			// Dragging needs the left button, a press recorded in mouseDownPoint, and a DragMode other than
 			// Manual.
-			if (e.Button == MouseButtons.Left && hm != Point.Empty && dragAppearance != DragMode.Manual)
+			if (e.Button == MouseButtons.Left && mouseDownPoint != Point.Empty && dragAppearance != DragMode.Manual)
 			{
 				Point cursorPosition = System.Windows.Forms.Cursor.Position;
 				if (this.e(cursorPosition.X, cursorPosition.Y))
 				{
-					if (hw != null)
+					if (dragItem != null)
 					{
 						// DoDragDrop blocks until the drop ends. AllowDrop is forced on for the
 						// drag and restored afterwards, and t() clears the drag feedback in
 						// between.
 						bool allowDrop = AllowDrop;
 						JNSN.a(this, true);
-						DoDragDrop(hw, DragDropEffects.All);
+						DoDragDrop(dragItem, DragDropEffects.All);
 						t();
 						JNSN.a(this, allowDrop);
-						hm = Point.Empty;
+						mouseDownPoint = Point.Empty;
 						ha = false;
 						return;
 					}
@@ -575,22 +575,22 @@ namespace Janus.Windows.ButtonBar
 						DoDragDrop(ib, DragDropEffects.All);
 						t();
 						JNSN.a(this, allowDrop);
-						hm = Point.Empty;
+						mouseDownPoint = Point.Empty;
 						ha = false;
 					}
 				}
 				return;
 			}
-			if (gn.Contains(e.X, e.Y))
+			if (clientArea.Contains(e.X, e.Y))
 			{
 				ButtonBarItem item = this.a(e.X, e.Y);
 				g((ButtonBarGroup)null);
 				if (item != null)
 				{
 					// While the left button is held, only the pressed item reacts to hover.
-					if (e.Button != MouseButtons.Left || Object.ReferenceEquals(item, hw))
+					if (e.Button != MouseButtons.Left || Object.ReferenceEquals(item, dragItem))
 					{
-						if (item.Enabled && ig.Enabled)
+						if (item.Enabled && activeGroup.Enabled)
 						{
 							this.a(item.Cursor);
 							// The tooltip is rebuilt only when the hovered item changes, so a
@@ -668,42 +668,42 @@ namespace Janus.Windows.ButtonBar
 		{
 			Update();
 			// Any rename in progress is committed before a new one starts.
-			if (Controls.Contains(fq))
+			if (Controls.Contains(editTextBox))
 				u();
 			if (item == null)
 				return;
-			fq.Tag = item;
-			fq.Text = item.Text;
+			editTextBox.Tag = item;
+			editTextBox.Text = item.Text;
 			Rectangle bounds = item.b();
-			if (ig.View == ButtonBarView.SmallIcons)
+			if (activeGroup.View == ButtonBarView.SmallIcons)
 				bounds = item.c();
 			else if (selectionArea == SelectionArea.FullItem)
 				bounds.Height += 6;
 			// The editor sits 2 px inside the item on every side.
 			bounds.Inflate(-2, -2);
-			fq.Bounds = bounds;
-			fq.SelectionStart = item.Text.Length;
-			fq.ScrollToCaret();
-			Controls.Add(fq);
-			JNSN.a(fq);
+			editTextBox.Bounds = bounds;
+			editTextBox.SelectionStart = item.Text.Length;
+			editTextBox.ScrollToCaret();
+			Controls.Add(editTextBox);
+			JNSN.a(editTextBox);
 		}
 
 		public void RenameGroup(ButtonBarGroup group)
 		{
 			Update();
-			if (Controls.Contains(fq))
+			if (Controls.Contains(editTextBox))
 				u();
 			if (group == null)
 				return;
-			fq.Tag = group;
-			fq.Text = group.Text;
+			editTextBox.Tag = group;
+			editTextBox.Text = group.Text;
 			Rectangle bounds = group.Bounds;
 			bounds.Inflate(-2, -2);
-			fq.Bounds = bounds;
-			fq.SelectionStart = group.Text.Length;
-			fq.ScrollToCaret();
-			Controls.Add(fq);
-			JNSN.a(fq);
+			editTextBox.Bounds = bounds;
+			editTextBox.SelectionStart = group.Text.Length;
+			editTextBox.ScrollToCaret();
+			Controls.Add(editTextBox);
+			JNSN.a(editTextBox);
 		}
 
 		protected override void OnLeave(EventArgs e)
@@ -718,41 +718,41 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private Boolean u()
 		{
-			if (fq.Tag != null)
+			if (editTextBox.Tag != null)
 			{
 				// The exact type is compared, so subclasses of ButtonBarItem or ButtonBarGroup
 				// match neither branch.
-				if (Object.ReferenceEquals(fq.Tag.GetType(), typeof(ButtonBarItem)))
+				if (Object.ReferenceEquals(editTextBox.Tag.GetType(), typeof(ButtonBarItem)))
 				{
-					ButtonBarItem item = (ButtonBarItem)fq.Tag;
-					if (fq.Text != null)
+					ButtonBarItem item = (ButtonBarItem)editTextBox.Tag;
+					if (editTextBox.Text != null)
 					{
-						item.Text = fq.Text;
+						item.Text = editTextBox.Text;
 						OnItemRenamed(new ItemEventArgs(item));
 					}
-					if (Controls.Contains(fq))
+					if (Controls.Contains(editTextBox))
 					{
-						Controls.Remove(fq);
+						Controls.Remove(editTextBox);
 						return true;
 					}
 				}
-				else if (Object.ReferenceEquals(fq.Tag.GetType(), typeof(ButtonBarGroup)))
+				else if (Object.ReferenceEquals(editTextBox.Tag.GetType(), typeof(ButtonBarGroup)))
 				{
-					ButtonBarGroup group = (ButtonBarGroup)fq.Tag;
+					ButtonBarGroup group = (ButtonBarGroup)editTextBox.Tag;
 					// A group raises GroupRenamed only when its text changed. An item is renamed
 					// whenever the text is not null.
-					if (group.Text != fq.Text)
+					if (group.Text != editTextBox.Text)
 					{
-						group.Text = fq.Text;
+						group.Text = editTextBox.Text;
 						OnGroupRenamed(new GroupEventArgs(group));
 					}
-					if (Controls.Contains(fq))
+					if (Controls.Contains(editTextBox))
 					{
-						Controls.Remove(fq);
+						Controls.Remove(editTextBox);
 						return true;
 					}
 				}
-				fq.Tag = null;
+				editTextBox.Tag = null;
 			}
 			return false;
 		}
@@ -767,10 +767,10 @@ namespace Janus.Windows.ButtonBar
 			else if (Keys.Escape == key)
 			{
 				// Escape drops the edit without applying the text.
-				fq.Tag = null;
-				if (Controls.Contains(fq))
+				editTextBox.Tag = null;
+				if (Controls.Contains(editTextBox))
 				{
-					Controls.Remove(fq);
+					Controls.Remove(editTextBox);
 					return true;
 				}
 			}
@@ -794,15 +794,15 @@ namespace Janus.Windows.ButtonBar
 		private void a(Int32 delta)
 		{
 			// Wheel input is ignored until the handle exists and the client area is non-empty.
-			// Negative steps scroll with fr, and positive steps scroll with fo.
+			// Negative steps scroll with secondaryHelper, and positive steps scroll with primaryHelper.
 			if (Created && ClientRectangle.Width > 0 && ClientRectangle.Height > 0)
 			{
 				if (delta < 0)
 				{
-					if (fr != null && fr.Visible && fr.c())
+					if (secondaryHelper != null && secondaryHelper.Visible && secondaryHelper.c())
 						o();
 				}
-				else if (delta > 0 && fo != null && fo.Visible && fo.c())
+				else if (delta > 0 && primaryHelper != null && primaryHelper.Visible && primaryHelper.c())
 					n();
 			}
 		}
@@ -833,19 +833,19 @@ namespace Janus.Windows.ButtonBar
 			base.OnMouseDown(e);
 			JNSN.a(this);
 			u();
-			hm = System.Windows.Forms.Cursor.Position;
+			mouseDownPoint = System.Windows.Forms.Cursor.Position;
 			if (e.Button == MouseButtons.Left)
 			{
-				if (gn.Contains(e.X, e.Y))
+				if (clientArea.Contains(e.X, e.Y))
 				{
 					ButtonBarItem item = this.a(e.X, e.Y);
-					if (item != null && item.Enabled && ig.Enabled)
+					if (item != null && item.Enabled && activeGroup.Enabled)
 					{
 						this.e((ButtonBarItem)null);
 						item.nk = ItemState.SelectedFocus;
 						hl = item;
 						this.e(item);
-						hw = item;
+						dragItem = item;
 						return;
 					}
 				}
@@ -857,7 +857,7 @@ namespace Janus.Windows.ButtonBar
 						group.lr = ItemState.Selected;
 						ia = group;
 						Invalidate(group.Bounds);
-						hw = null;
+						dragItem = null;
 						ib = group;
 					}
 				}
@@ -914,8 +914,8 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
 			base.OnMouseUp(e);
-			hm = Point.Empty;
-			if (!gn.Contains(e.X, e.Y))
+			mouseDownPoint = Point.Empty;
+			if (!clientArea.Contains(e.X, e.Y))
 			{
 				ButtonBarGroup group = this.b(e.X, e.Y);
 				if (group != null && group.lr == ItemState.Selected)
@@ -925,13 +925,13 @@ namespace Janus.Windows.ButtonBar
 					group.lr = ItemState.Normal;
 					Invalidate(group.Bounds);
 					Update();
-					if (!Object.ReferenceEquals(group, ig))
+					if (!Object.ReferenceEquals(group, activeGroup))
 					{
 						hx = null;
 						this.e((ButtonBarItem)null);
-						// The e(group) path is taken only when gp is off, gn has area and no
+						// The e(group) path is taken only when gp is off, clientArea has area and no
 						// unfold effect is set. Otherwise the group is assigned directly.
-						if (!gp && gn.Height > 0 && gn.Width > 0 && fw == UnfoldEffect.None)
+						if (!gp && clientArea.Height > 0 && clientArea.Width > 0 && fw == UnfoldEffect.None)
 							this.e(group);
 						else
 							SelectedGroup = group;
@@ -975,7 +975,7 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 			ib = null;
-			hw = null;
+			dragItem = null;
 			// After release, a selected item that was left in a non-Normal state is redrawn.
 			if (selectedItem != null && selectedItem.nk != ItemState.Normal && !gg)
 			{
@@ -1068,15 +1068,15 @@ namespace Janus.Windows.ButtonBar
 				{
 					flatBorderColor = value;
 					it.i(value);
-					if (fr != null)
+					if (secondaryHelper != null)
 					{
-						fr.SetBorderColor(value);
-						fr.Invalidate();
+						secondaryHelper.SetBorderColor(value);
+						secondaryHelper.Invalidate();
 					}
-					if (fo != null)
+					if (primaryHelper != null)
 					{
-						fo.SetBorderColor(value);
-						fo.Invalidate();
+						primaryHelper.SetBorderColor(value);
+						primaryHelper.Invalidate();
 					}
 					Invalidate(ClientRectangle);
 				}
@@ -1164,7 +1164,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						// Selecting an item in another group switches SelectedGroup to that group.
 						// This happens after ItemSelected is raised and before EnsureVisible.
-						if (!Object.ReferenceEquals(selectedItem.mp.a(), ig))
+						if (!Object.ReferenceEquals(selectedItem.mp.a(), activeGroup))
 						{
 							SelectedGroup = selectedItem.mp.a();
 							Update();

@@ -43,7 +43,7 @@ namespace Janus.Windows.ButtonBar
 
 			// Selecting the group clears clWnd (see SelectedGroup). Update repaints synchronously
 			// so the new group's layout exists before scrolling.
-			if (selGroup != item.Group) {
+			if (activeGroup != item.Group) {
 				this.SelectedGroup = item.Group;
 				base.Update();
 			}
@@ -53,7 +53,7 @@ namespace Janus.Windows.ButtonBar
 			if (!isItemsAreaValid) {
 				Graphics gg = CreateGraphics();
 				ButtonBarFormatStyle f = fmtStyle;
-				this.OnInvalidateLayoutSize(gg, selGroup, f);
+				this.OnInvalidateLayoutSize(gg, activeGroup, f);
 				gg.Dispose();
 			}
 			
@@ -81,11 +81,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return selGroup;
+				return activeGroup;
 			}
 			set
 			{
-				if (value != this.selGroup) {
+				if (value != this.activeGroup) {
 					// null is accepted only when the bar has no groups; otherwise
 					// ArgumentNullException is thrown.
 					if (value == null && groups.Count > 0) {
@@ -103,31 +103,31 @@ namespace Janus.Windows.ButtonBar
 						return;
 					}
 					
-					// The old group is deselected before selGroup is replaced, so at most one
+					// The old group is deselected before activeGroup is replaced, so at most one
 					// group carries the selected flag.
 					isSelectingGroup = true;
-					if (selGroup != null) {
-						selGroup.SetSelected(false);
+					if (activeGroup != null) {
+						activeGroup.SetSelected(false);
 					}
-					selGroup = value;
+					activeGroup = value;
 					EventArgs e = new EventArgs();
 
-					if (selGroup != null)
-						selGroup.SetSelected(true);
+					if (activeGroup != null)
+						activeGroup.SetSelected(true);
 
 					// Deselect current item of the previous group.
 					this.SetSelectedItem(null);
 					// clWnd is cleared on every group change. EnsureVisible relies on this and
 					// calls Update after switching groups so it is rebuilt before scrolling.
 					clWnd = null;
-					// GroupSelected fires after selGroup, its flag and the cleared item are in
+					// GroupSelected fires after activeGroup, its flag and the cleared item are in
 					// place, but before visibility handling and the refresh.
 					this.OnGroupSelected(e);
 					
 					// A group that is hidden can still become selected. SetGroupVisibility is then
 					// applied to it.
-					if (selGroup != null && !selGroup.Visible)
-						this.SetGroupVisibility(selGroup, false);
+					if (activeGroup != null && !activeGroup.Visible)
+						this.SetGroupVisibility(activeGroup, false);
 					
 					this.RefreshGroupStates(true);
 				}
@@ -208,8 +208,8 @@ namespace Janus.Windows.ButtonBar
 		private Image GetBackImage()
 		{
 			// A selected group's background image overrides the control's own.
-			if (selGroup != null && selGroup.BackgroundImage != null) {
-				return selGroup.BackgroundImage;
+			if (activeGroup != null && activeGroup.BackgroundImage != null) {
+				return activeGroup.BackgroundImage;
 			} 
 			else if (this.BackgroundImage != null) {
 				return this.BackgroundImage;
@@ -221,8 +221,8 @@ namespace Janus.Windows.ButtonBar
 		private ImageDrawMode GetBackImageDrawMode()
 		{
 			// The draw mode follows whichever image GetBackImage picked.
-			if (selGroup != null && SelectedGroup.BackgroundImage != null)
-				return selGroup.BackGroundImageDrawMode;
+			if (activeGroup != null && SelectedGroup.BackgroundImage != null)
+				return activeGroup.BackGroundImageDrawMode;
 			return backImageDrawMode;
 		}
 		
@@ -297,11 +297,11 @@ namespace Janus.Windows.ButtonBar
 			else
 				SetEnableThemes(false);
 
-			// The theme helper is created lazily from the first four images of ofReferenceTable.
+			// The theme helper is created lazily from the first four images of internalImageList.
 			// The same creation is repeated wherever it is first needed.
-			if (jsi == null && enableThemes) 
-				jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
-					ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
+			if (scrollHelper == null && enableThemes) 
+				scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1],
+					internalImageList.Images[2], internalImageList.Images[3]);
 				
 			imgLocation = Point.Empty;
 			this.DrawControlBackground(e.Graphics, e.ClipRectangle, true);
@@ -895,12 +895,12 @@ namespace Janus.Windows.ButtonBar
 			Font f = actualFmtStyle.GetFont(this.Font);
 			if (IsThemed(ThemedArea.Groups) == true) 
 			{
-				if (jsi == null) {
-					jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
-						ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
+				if (scrollHelper == null) {
+					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1],
+						internalImageList.Images[2], internalImageList.Images[3]);
 				}
 
-				jsi.DrawVSGroup(g, rect, rcText, brRTmp, f,
+				scrollHelper.DrawVSGroup(g, rect, rcText, brRTmp, f,
 					group.Text, bChecked, paintWhite, 
 					groupImg, group.Icon ,bEnabled, alignStringFormat,
 					actualFmtStyle.GetTextBrush(), rotation, drawText,
@@ -945,13 +945,13 @@ namespace Janus.Windows.ButtonBar
 		
 		private void RefreshGroupArea(ButtonBarItem item) 
 		{
-			if (selGroup != null) {
+			if (activeGroup != null) {
 				// Draw the group's items again.
 				Invalidate(item.RectangleInner);
 
 				// In LargeIcons view the text rectangle is invalidated on its own, not assumed to
 				// be inside RectangleInner.
-				if (selGroup.View == ButtonBarView.LargeIcons) {
+				if (activeGroup.View == ButtonBarView.LargeIcons) {
 					// Draw the group's inner items again
 					Invalidate(item.TextRectangle);
 				}
@@ -1007,7 +1007,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			} 
 			// Without a selected group the unthemed background is not painted at all.
-			if (selGroup == null)
+			if (activeGroup == null)
 				return;
 			
 			ButtonBarFormatStyle fmtStyle = this.fmtStyle;
@@ -1029,9 +1029,9 @@ namespace Janus.Windows.ButtonBar
 					return;
 				}
 
-				if (jsi == null) {
-					jsi = new ThemePainter(ofReferenceTable.Images[0], ofReferenceTable.Images[1],
-						ofReferenceTable.Images[2], ofReferenceTable.Images[3]);
+				if (scrollHelper == null) {
+					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1],
+						internalImageList.Images[2], internalImageList.Images[3]);
 				}
 				VisualStyle vsStyleBackground = VisualStyleInternal(ThemedArea.Background);
 
@@ -1042,7 +1042,7 @@ namespace Janus.Windows.ButtonBar
 				
 				// The gradient uses the workArea field, not the parameter, so it always spans the
 				// whole work area and partial repaints continue the same gradient.
-				Brush gradientColorBrush = jsi.GetMyGradientColorBrush(this.workArea, vsStyleBackground, rot);
+				Brush gradientColorBrush = scrollHelper.GetMyGradientColorBrush(this.workArea, vsStyleBackground, rot);
 				if (gradientColorBrush != null) {
 					g.FillRectangle(gradientColorBrush, r);
 					gradientColorBrush.Dispose();

@@ -287,7 +287,7 @@ namespace Janus.Windows.ButtonBar
 			// The clip is replaced for the duration of item painting and restored at the end.
 			// myReg is disposed only after grfx.Clip no longer uses it.
 			oldClip = grfx.Clip;	//Save the current clipping
-			myReg = new Region(gn);  //There are no clipping so we create one
+			myReg = new Region(clientArea);  //There are no clipping so we create one
 			grfx.Clip = myReg;
 
 			bool onlyHandleOwnerDrawnBackground = false;
@@ -314,17 +314,17 @@ namespace Janus.Windows.ButtonBar
 			//If the control is Fixed don't take into account the navigation toolbars
 			if (ji)
 			{
-				Rectangle rec = gn;
-				if (il == ButtonBarOrientation.Horizontal)
+				Rectangle rec = clientArea;
+				if (orientation == ButtonBarOrientation.Horizontal)
 				{
 					// With the ji setting, the background reaches gm's far edge instead of
-					// stopping at gn. For example, gn.Left 10 and gm.Right 200 give a rec width of
+					// stopping at clientArea. For example, clientArea.Left 10 and gm.Right 200 give a rec width of
 					// 190.
-					rec.Width = gm.Right - gn.Left;
+					rec.Width = gm.Right - clientArea.Left;
 				}
 				else
 				{
-					rec.Height = gm.Bottom - gn.Top;
+					rec.Height = gm.Bottom - clientArea.Top;
 				}
 				myReg.Dispose();
 				myReg = new Region(rec);
@@ -338,33 +338,33 @@ namespace Janus.Windows.ButtonBar
 				if (!handled)
 					a(grfx, rec, groupStyle.b(rec), clipRectangle);
 				myReg.Dispose();
-				// The clip is set back to gn before any item is drawn, so items never paint past
-				// gn even though the background did.
-				myReg = new Region(gn);
+				// The clip is set back to clientArea before any item is drawn, so items never paint past
+				// clientArea even though the background did.
+				myReg = new Region(clientArea);
 				grfx.Clip = myReg;
 			}
 			else
 			{
 				if (onlyHandleOwnerDrawnBackground)
 				{
-					DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.GroupBackground, gn, null);
+					DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.GroupBackground, clientArea, null);
 					OnDrawButtonBarArea(e);
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, gn, groupStyle.b(gn), clipRectangle);
+					a(grfx, clientArea, groupStyle.b(clientArea), clipRectangle);
 			}
 
 			// The background's handled value must not carry over into the item loops.
 			handled = false;
 
-			Rectangle rec2 = Rectangle.Intersect(clipRectangle, gn);
+			Rectangle rec2 = Rectangle.Intersect(clipRectangle, clientArea);
 			// In SmallIcons only the image rectangle c() is tested. Other views also test the text
 			// rectangle b(), so an item whose text alone lies in the invalidated area is still
 			// repainted.
-			if (ig.View == ButtonBarView.SmallIcons)
+			if (activeGroup.View == ButtonBarView.SmallIcons)
 			{
-				foreach (ButtonBarItem item in ig.Items)
+				foreach (ButtonBarItem item in activeGroup.Items)
 				{
 					if (!item.Visible)
 					{
@@ -397,7 +397,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				foreach (ButtonBarItem item in ig.Items)
+				foreach (ButtonBarItem item in activeGroup.Items)
 				{
 					if (!item.Visible)
 					{
@@ -500,7 +500,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		private ButtonBarItem b(int index)
 		{
-			ButtonBarGroup grp = ig;
+			ButtonBarGroup grp = activeGroup;
 			if (grp == null)
 				return null;
 
@@ -526,7 +526,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		private ButtonBarItem c(int index)
 		{
-			ButtonBarGroup grp = ig;
+			ButtonBarGroup grp = activeGroup;
 			if (grp == null)
 				return null;
 
@@ -542,46 +542,46 @@ namespace Janus.Windows.ButtonBar
 
 		#region Navigation buttons
 		/// <summary>
-		/// Shows or hides the two scroll buttons fo and fr. Both are hidden when gn has no height
+		/// Shows or hides the two scroll buttons primaryHelper and secondaryHelper. Both are hidden when clientArea has no height
 		/// (vertical) or no width (horizontal).
 		/// </summary>
 		private void D()
 		{
-			ButtonBarItem firstItem = h(ig);
-			ButtonBarItem lastItem = i(ig);
+			ButtonBarItem firstItem = h(activeGroup);
+			ButtonBarItem lastItem = i(activeGroup);
 
-			if (il == ButtonBarOrientation.Vertical)
+			if (orientation == ButtonBarOrientation.Vertical)
 			{
-				if (gn.Height <= 0)
+				if (clientArea.Height <= 0)
 				{
-					fo.a(false);
-					fr.a(false);
+					primaryHelper.a(false);
+					secondaryHelper.a(false);
 				}
 				else
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Up Button
 					if (hx == null || firstItem == null || (hx.ms == firstItem.ms &&
-						hx.c().Top >= gn.Top))
+						hx.c().Top >= clientArea.Top))
 					{
-						fo.a(false);
+						primaryHelper.a(false);
 					}
 					else
 					{
-						fo.a(true);
+						primaryHelper.a(true);
 					}
 
-					if (ig != null && lastItem != null)
+					if (activeGroup != null && lastItem != null)
 					{
 						//If the image of the selected item is outside the ClientRectangle
 						//show the Down Button
-						if (ig.View == ButtonBarView.LargeIcons)
+						if (activeGroup.View == ButtonBarView.LargeIcons)
 						{
 							//for Large icons
 							if (hx == null)
 							{
-								fr.a(false);
-								// The return leaves fo as already set above. Only fr is forced
+								secondaryHelper.a(false);
+								// The return leaves primaryHelper as already set above. Only secondaryHelper is forced
 								// off.
 								return;
 							}
@@ -589,80 +589,80 @@ namespace Janus.Windows.ButtonBar
 							// In LargeIcons the text rectangle lies below the image, so the last
 							// item's text bottom decides. The button is also hidden when hx is
 							// already the last item.
-							if (lastItem.b().Bottom <= gn.Bottom || hx.ms == lastItem.ms)
-								fr.a(false);
+							if (lastItem.b().Bottom <= clientArea.Bottom || hx.ms == lastItem.ms)
+								secondaryHelper.a(false);
 							else
-								fr.a(true);
+								secondaryHelper.a(true);
 						}
 						else
 						{
 							//for Small Icons
-							if (lastItem.c().Bottom <= gn.Bottom)
-								fr.a(false);
+							if (lastItem.c().Bottom <= clientArea.Bottom)
+								secondaryHelper.a(false);
 							else
-								fr.a(true);
+								secondaryHelper.a(true);
 						}
 					}
 					else
 					{
-						fr.a(false);
+						secondaryHelper.a(false);
 					}
 				}
 			}
 			else
 			{
-				if (gn.Width <= 0)
+				if (clientArea.Width <= 0)
 				{
-					fo.a(false);
-					fr.a(false);
+					primaryHelper.a(false);
+					secondaryHelper.a(false);
 				}
 				else
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Left Button
-					if (hx == null || firstItem == null || (hx.ms == firstItem.ms && hx.c().Left >= gn.Left))
+					if (hx == null || firstItem == null || (hx.ms == firstItem.ms && hx.c().Left >= clientArea.Left))
 					{
-						fo.a(false);
+						primaryHelper.a(false);
 					}
 					else
 					{
-						fo.a(true);
+						primaryHelper.a(true);
 					}
 
-					if (ig != null && ig.Items.Count > 0)
+					if (activeGroup != null && activeGroup.Items.Count > 0)
 					{
 						//If the image of the last item is outside the ClientRectangle
 						//show the Right Button
-						lastItem = i(ig);
+						lastItem = i(activeGroup);
 						if (lastItem != null)
 						{
-							// There is a 10 px slack. If the last image ends at 95 and gn.Right is
+							// There is a 10 px slack. If the last image ends at 95 and clientArea.Right is
 							// 100, then 105 > 100, so the right button can still show.
-							if (lastItem.c().Right + 10 <= gn.Right || this.hx == lastItem)
+							if (lastItem.c().Right + 10 <= clientArea.Right || this.hx == lastItem)
 							{
-								fr.a(false);
+								secondaryHelper.a(false);
 							}
 							else if (this.hx == null)
 							{
-								fr.a(false);
+								secondaryHelper.a(false);
 							}
 							else if (lastItem.c().Left != this.hx.c().Left)
 							{
-								fr.a(true);
+								secondaryHelper.a(true);
 							}
 							else
 							{
-								fr.a(false);
+								secondaryHelper.a(false);
 							}
 						}
 						else
 						{
-							fr.a(false);
+							secondaryHelper.a(false);
 						}
 					}
 					else
 					{
-						fr.a(false);
+						secondaryHelper.a(false);
 					}
 				}
 			}
@@ -762,17 +762,17 @@ namespace Janus.Windows.ButtonBar
 			//Draw the background space
 			if (this.a(ThemedArea.Background))
 			{
-				// iu is created once, from the first four images of fp, and reused by the border
+				// scrollHelper is created once, from the first four images of internalImageList, and reused by the border
 				// and item painting.
-				if (iu == null)
-					iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+				if (scrollHelper == null)
+					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
 				float Angle = 0f;
-				if (il == ButtonBarOrientation.Horizontal)
+				if (orientation == ButtonBarOrientation.Horizontal)
 					Angle = 90f;
 				// The brush spans the whole client area while only clipRectangle is filled, so a
 				// partial repaint lines up with the rest of the gradient. An angle of 90 turns it
 				// for horizontal orientation.
-				System.Drawing.Brush backgroundBrush = iu.a(base.ClientRectangle, vs, Angle);
+				System.Drawing.Brush backgroundBrush = scrollHelper.a(base.ClientRectangle, vs, Angle);
 				if (backgroundBrush != null)
 				{
 					grfx.FillRectangle(backgroundBrush, clipRectangle);
@@ -804,8 +804,8 @@ namespace Janus.Windows.ButtonBar
 			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
 			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
-				if (iu == null)
-					iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
+				if (scrollHelper == null)
+					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
 				// For a themed border nothing is drawn yet. The content area shrinks by 1 px per
 				// side, e.g. 200x400 at (0,0) becomes 198x398 at (1,1).
 				rec.Inflate(-1, -1);
@@ -843,12 +843,12 @@ namespace Janus.Windows.ButtonBar
 				}
 				if (!ht)
 				{
-					d(grfx, ig, ControlAreaStyle);
+					d(grfx, activeGroup, ControlAreaStyle);
 					ht = true;
 				}
 				// The items area is painted only for a selected group that is not a Container.
 				// Headers are painted afterwards so they sit over the item background.
-				if (ig != null && !ig.Container)
+				if (activeGroup != null && !activeGroup.Container)
 					this.b(grfx, clipRectangle, ControlAreaStyle);
 				a(grfx, clipRectangle, ControlAreaStyle);
 			}
@@ -862,14 +862,14 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
-					Pen linePen = new Pen(iu.k);
+					Pen linePen = new Pen(scrollHelper.k);
 					rec = JNSN.a(grfx, linePen, rec);
 					linePen.Dispose();
 					linePen = null;
 				}
 				else
 				{
-					rec = JNSN.a(grfx, iu.a(), rec);
+					rec = JNSN.a(grfx, scrollHelper.a(), rec);
 				}
 			}
 			else if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
@@ -906,11 +906,11 @@ namespace Janus.Windows.ButtonBar
 				if (!Enum.IsDefined(typeof(ImageDrawMode), value))
 					throw new InvalidEnumArgumentException();
 
-				// Setting the same value does nothing. A change repaints only the gn area.
+				// Setting the same value does nothing. A change repaints only the clientArea area.
 				if (value != imageDrawMode)
 				{
 					imageDrawMode = value;
-					Invalidate(this.gn);
+					Invalidate(this.clientArea);
 				}
 			}
 		}
@@ -1080,11 +1080,11 @@ namespace Janus.Windows.ButtonBar
 			bool hasUser32 = false;
 
 			// Despite its name, this holds a(ThemedArea.Items). When true, the frame is painted
-			// through iu or JNSJ instead of through it.
+			// through scrollHelper or JNSJ instead of through it.
 			bool onlyHandleOwnerDrawnArea = a(ThemedArea.Items);
 			// An item counts as enabled only if the item, the control and the selected group are
 			// all enabled. A disabled item never gets the selected or focused style.
-			bool itemEnabled = item.Enabled && Enabled && ig.Enabled;
+			bool itemEnabled = item.Enabled && Enabled && activeGroup.Enabled;
 			VisualStyle vs = c(ThemedArea.Items);
 
 			GroupAppearance groupAppearance = GroupAppearance.Flat;
@@ -1167,9 +1167,9 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (itemFocused || itemSelected)
 					{
-						if (iu == null)
-							iu = new ThemePainter(fp.Images[0], fp.Images[1], fp.Images[2], fp.Images[3]);
-						iu.a(grfx, imageRectangle, itemFocused, itemSelected);
+						if (scrollHelper == null)
+							scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
+						scrollHelper.a(grfx, imageRectangle, itemFocused, itemSelected);
 					}
 				}
 				else
@@ -1232,10 +1232,10 @@ namespace Janus.Windows.ButtonBar
 			if (!group.Enabled)
 			{
 				// Disabled text is shifted 1 px right and down and drawn through the helper with
-				// the group's BackColor. The helper gets the flat variant when ih is Flat.
+				// the group's BackColor. The helper gets the flat variant when groupAppearance is Flat.
 				textRectangle.Offset(1, 1);
 				bool flatText = false;
-				if (ih == GroupAppearance.Flat)
+				if (groupAppearance == GroupAppearance.Flat)
 				{
 					flatText = true;
 				}
@@ -1288,7 +1288,7 @@ namespace Janus.Windows.ButtonBar
 
 			// Text is drawn as disabled, in GrayText shifted by 1 px, if the item, the control or
 			// the selected group is disabled.
-			if (!item.Enabled || !Enabled || !ig.Enabled)
+			if (!item.Enabled || !Enabled || !activeGroup.Enabled)
 			{
 				textRectangle.Offset(1, 1);
 				a(grfx, System.Drawing.SystemColors.GrayText, item.Text, textFont, stringFormat, textRectangle, nst, itemFormatStyle.ForeColorAlphaMode);
