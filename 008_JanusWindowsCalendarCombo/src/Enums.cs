@@ -94,15 +94,19 @@ namespace Janus.Windows.CalendarCombo
 		TimeOnly = Time
 	}
 
+	/// <summary>
+	/// Masked edits the date part by part; Free edits it as text in a text box. The other names
+	/// SRCustomControls and TalneVio give their text-box date fields stand for Free.
+	/// </summary>
 	public enum EditStyle
 	{
 		Masked = 0,
 		Free = 1,
-		Standard = 2,
-		DropDown = 3,
-		DropDownList = 4,
-		DropDownButton = 5,
-		DateTimePicker = 6
+		Standard = Free,
+		DropDown = Free,
+		DropDownList = Free,
+		DropDownButton = Free,
+		DateTimePicker = Free
 	}
 
 	internal enum PredefinedStyle
