@@ -52,6 +52,7 @@ GO
 CREATE TABLE [dbo].[tblABookEntryType] (
 	[ABookEntryTypeUC] varchar(50) NOT NULL PRIMARY KEY,
 	[ABookClassTypeUC_FK] int NULL,
+	[ABookClassDefault] bit NULL DEFAULT 0,
 	[ABookEntryTypeDescription] varchar(255) NULL,
 	[Category] varchar(255) NULL
 )
@@ -84,6 +85,7 @@ GO
 
 CREATE TABLE [dbo].[tblABookLocationType] (
 	[ABookLocationTypeUC] varchar(50) NOT NULL PRIMARY KEY,
+	[ABookLocationDefault] bit NULL DEFAULT 0,
 	[ABookLocationTypeDescription] varchar(255) NULL
 )
 GO
@@ -309,12 +311,14 @@ GO
 
 CREATE TABLE [dbo].[tblActionPlanTemplateItems] (
 	[ActionPlanTemplateItemUC] int NOT NULL PRIMARY KEY,
+	[ActionPlanTemplateUC_FK] int NULL,
 	[ActionPlanItemName] varchar(255) NULL,
-	[ActionPlanEMailDocName] varchar(255) NULL,
 	[ActionPlanItemOffset] varchar(255) NULL,
 	[ActionPlanItemOffsetType] varchar(255) NULL,
 	[ActionPlanItemExportAppt] varchar(255) NULL,
-	[ActionPlanItemExportToDo] varchar(255) NULL
+	[ActionPlanItemExportToDo] varchar(255) NULL,
+	[ActionPlanEMailDocUC_FK] int NULL,
+	[ActionPlanEMailDocName] varchar(255) NULL
 )
 GO
 
@@ -699,7 +703,9 @@ GO
 CREATE TABLE [dbo].[tblCustomAttributeFieldsAndTablesAndCategories] (
 	[CustomAttributeFieldUC_FK] int NULL,
 	[CustomAttributeFieldOrder] int NULL,
-	[CustomAttributeFieldTableuc_fk] int NULL
+	[CustomAttributeFieldTableuc_fk] int NULL,
+	[CustomAttributeFieldClassificationUC_FK] int NULL,
+	[CustomAttributeFieldDefault] bit NULL DEFAULT 0
 )
 GO
 
@@ -944,8 +950,8 @@ CREATE TABLE [dbo].[tblDealProcSchedule] (
 	[DealProcScheduleEMailDocName] varchar(300) NULL,
 	[DealProcScheduleDealUC] int NULL,
 	[DealProcScheduleDealTypeUC] int NULL,
-	[DealProcScheduleClosingDate] datetime NULL,
 	[DealProcScheduleComments] text NULL,
+	[DealProcScheduleClosingDate] datetime NULL,
 	[DealProcScheduleDueDiligence] varchar(255) NULL,
 	[DealProcScheduleAppraisalDate] datetime NULL,
 	[DealProcScheduleAppraiserName] varchar(255) NULL,
@@ -1536,9 +1542,9 @@ CREATE TABLE [dbo].[tblPropertyClassification] (
 	[PropertyClassificationUC] int NOT NULL PRIMARY KEY,
 	[PropertyClassificationType] varchar(255) NULL,
 	[PropertyClassTypeUC_FK] int NULL,
-	[PropertyClassificationIsResidential] bit NULL DEFAULT 0,
 	[PropertyClassificationIsUnit] bit NULL DEFAULT 0,
-	[PropertyClassificationIsSingleFamily] bit NULL DEFAULT 0
+	[PropertyClassificationIsSingleFamily] bit NULL DEFAULT 0,
+	[PropertyClassificationIsResidential] bit NULL DEFAULT 0
 )
 GO
 
@@ -1819,9 +1825,9 @@ GO
 
 CREATE TABLE [dbo].[tblSRImportUCMaps] (
 	[SRImportUC_FK] int NULL,
-	[NewRecordUC_FK] int NULL,
 	[TableUC_FK] int NULL,
-	[OldRecordUC_FK] int NULL
+	[OldRecordUC_FK] int NULL,
+	[NewRecordUC_FK] int NULL
 )
 GO
 
@@ -1934,7 +1940,10 @@ CREATE TABLE [dbo].[tblToDoItems] (
 	[DateTimeEntered] varchar(255) NULL,
 	[DateTimeModified] varchar(255) NULL,
 	[Deleted] bit NULL DEFAULT 0,
-	[ToDoLayout] text NULL
+	[ToDoLayout] text NULL,
+	[TableName] varchar(100) NULL,
+	[FieldName] varchar(50) NULL,
+	[FieldValue] varchar(255) NULL
 )
 GO
 
@@ -1963,11 +1972,11 @@ GO
 
 CREATE TABLE [dbo].[tblUserSecurityRights] (
 	[UserSecurityRightsUniqueCode] int NOT NULL PRIMARY KEY,
-	[UserSecurityRights] varchar(255) NULL,
+	[UserID] varchar(50) NULL,
+	[SecurityRightsUniqueCode] int NULL,
 	[UserSecurityRightsHasPermission] varchar(255) NULL,
 	[UserSecurityGroupID] varchar(50) NULL,
-	[SecurityRightsUniqueCode] int NULL,
-	[UserID] varchar(50) NULL
+	[UserSecurityRights] varchar(255) NULL
 )
 GO
 
