@@ -14,9 +14,9 @@ namespace Janus.Windows.GridEX
         public GridEXFilterCondition() { }
         public GridEXFilterCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1)
         { Column = column; ConditionOperator = conditionOperator; Value1 = value1; }
-        public GridEXColumn Column { get; set; }
-        public ConditionOperator ConditionOperator { get; set; }
-        public object Value1 { get; set; }
+        internal GridEXColumn Column { get; }
+        internal ConditionOperator ConditionOperator { get; set; }
+        internal object Value1 { get; }
         public void AddCondition(GridEXFilterCondition condition) => AddCondition(LogicalOperator.And, condition);
         public void AddCondition(LogicalOperator logicalOperator, GridEXFilterCondition condition)
         { condition.joinedBy = logicalOperator; conditions.Add(condition); }
@@ -73,7 +73,7 @@ namespace Janus.Windows.GridEX
     {
         public GridEXFormatCondition(GridEXColumn column, ConditionOperator conditionOperator, object value1)
             : base(column, conditionOperator, value1) { }
-        public string Key { get; set; } = "";
+        internal string Key { get; set; } = "";
         public GridEXFormatStyle FormatStyle { get; } = new GridEXFormatStyle();
     }
 

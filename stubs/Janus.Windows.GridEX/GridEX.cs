@@ -104,8 +104,8 @@ namespace Janus.Windows.GridEX
         public event RowActionEventHandler RowEditCanceled;
         public event RowActionCancelEventHandler DeletingRecord;
 
-        protected virtual void OnSelectionChanged(EventArgs e) => SelectionChanged?.Invoke(this, e);
-        protected virtual void OnFormattingRow(RowLoadEventArgs e) => FormattingRow?.Invoke(this, e);
+        private void OnSelectionChanged(EventArgs e) => SelectionChanged?.Invoke(this, e);
+        private void OnFormattingRow(RowLoadEventArgs e) => FormattingRow?.Invoke(this, e);
         #endregion
 
         /// <summary>Settings made between BeginInit and EndInit (the designer's) take effect together at EndInit.</summary>

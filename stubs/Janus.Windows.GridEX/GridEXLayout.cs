@@ -35,7 +35,6 @@ namespace Janus.Windows.GridEX
             set { if (value && GridEX != null) GridEX.CurrentLayout = this; else pendingCurrent = value; }
         }
         internal bool pendingCurrent;
-        public override string ToString() => Description.Length > 0 ? Description : Key;
     }
 
     public class GridEXLayoutCollection : GridEXItemList<GridEXLayout>

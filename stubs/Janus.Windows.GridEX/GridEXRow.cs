@@ -93,7 +93,7 @@ namespace Janus.Windows.GridEX
     {
         private readonly GridEX grid;
         internal GridEXSelectedItem(GridEX grid, int position) { this.grid = grid; Position = position; }
-        public int Position { get; }
+        internal int Position { get; }
         public RowType RowType => grid.GetRow(Position).RowType;
         public GridEXRow GetRow() => grid.GetRow(Position);
     }

@@ -133,7 +133,6 @@ namespace Janus.Windows.GridEX
             if (FormatString.Length > 0 && value is IFormattable f) return f.ToString(FormatString, null);
             return Convert.ToString(value);
         }
-        public override string ToString() => Key;
     }
 
     internal class GridEXSortKey

@@ -65,7 +65,7 @@ namespace Janus.Windows.GridEX.EditControls
 
         private object EmptyValue => NullBehavior.ToString().IndexOf("Zero", StringComparison.OrdinalIgnoreCase) >= 0 ? (object)0m : DBNull.Value;
 
-        protected virtual void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
+        private void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
 
         private void ShowValue()
         {

@@ -49,7 +49,7 @@ public class GridEXTests
         g.Row = 2;
         Assert.Equal(1, raised);
         Assert.Equal("Cid", g.GetRow().Cells["Name"].Text);
-        Assert.Equal(2, g.SelectedItems[0].Position);
+        Assert.Equal(2, g.SelectedItems[0].GetRow().Position);
         g.SelectedItems.Clear();
         Assert.Equal(0, g.SelectedItems.Count);
     }
@@ -98,7 +98,7 @@ public class GridEXTests
         g.RootTable.Columns["Hidden_Mark"].Visible = false;
         g.RootTable.Columns["Name"].Caption = "Full name";
         g.RootTable.Groups.Add(new GridEXGroup { Column = g.RootTable.Columns["City"] });
-        g.RootTable.FormatConditions.Add(new GridEXFormatCondition(g.RootTable.Columns["Hidden_Mark"], ConditionOperator.Equal, true) { Key = "Marked" });
+        g.RootTable.FormatConditions.Add(new GridEXFormatCondition(g.RootTable.Columns["Hidden_Mark"], ConditionOperator.Equal, true));
         g.GroupByBoxVisible = true;
         var layout = g.GetLayout();
 
@@ -107,7 +107,7 @@ public class GridEXTests
         Assert.False(other.RootTable.Columns["Hidden_Mark"].Visible);
         Assert.Equal("Full name", other.RootTable.Columns["Name"].Caption);
         Assert.Equal(RowType.GroupHeader, other.GetRow(0).RowType);
-        Assert.Equal("Marked", other.RootTable.FormatConditions[0].Key);
+        Assert.Equal(1, other.RootTable.FormatConditions.Count);
         Assert.True(other.GroupByBoxVisible);
         Assert.Equal(layout.LayoutString, other.GetLayout().LayoutString);
     }
