@@ -1,0 +1,84 @@
+using System;
+using System.Data;
+using System.Data.SqlClient;
+using Xunit;
+
+namespace SqlServerStub.Tests
+{
+    // Runs against the stand-in that stubs/setup-test-services.sh starts (port in SQLSTUB_PORT).
+    public class SqlServerTests
+    {
+        static string Server { get { return "127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSTUB_PORT") ?? "1433"); } }
+
+        static SqlConnection Open(string db)
+        {
+            var c = new SqlConnection("Data Source=" + Server + ";Initial Catalog=" + db + ";User ID=sa;Password=x;Pooling=false");
+            c.Open();
+            return c;
+        }
+
+        static int Exec(SqlConnection c, string sql)
+        {
+            using (var cmd = new SqlCommand(sql, c)) return cmd.ExecuteNonQuery();
+        }
+
+        static string NewDatabase()
+        {
+            string db = "T" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            using (var c = Open("master")) Exec(c, "CREATE DATABASE [" + db + "]");
+            return db;
+        }
+
+        [Fact]
+        public void TableProcedureParametersReaderAndDataSet()
+        {
+            using (var c = Open(NewDatabase()))
+            {
+                Exec(c, "CREATE TABLE [dbo].[tblContact] ([ContactUC] [int] IDENTITY (1, 1) NOT NULL, [Name] [nvarchar] (50) NULL, " +
+                        "[Born] [datetime] NULL, [Active] [bit] NOT NULL DEFAULT (1), [Balance] [money] NULL, CONSTRAINT [PK_tblContact] PRIMARY KEY CLUSTERED ([ContactUC]))");
+                Exec(c, "CREATE PROCEDURE dbo.usp_AddContact @Name nvarchar(50), @Born datetime, @NewUC int OUTPUT AS\r\n" +
+                        "SET NOCOUNT ON\r\nIF EXISTS (SELECT * FROM tblContact WHERE Name = @Name) BEGIN RAISERROR('Contact %s exists', 16, 1, @Name) RETURN 1 END\r\n" +
+                        "INSERT INTO tblContact (Name, Born, Balance) VALUES (@Name, @Born, 12.5)\r\nSET @NewUC = SCOPE_IDENTITY()\r\nRETURN 0");
+                using (var cmd = new SqlCommand("usp_AddContact", c) { CommandType = CommandType.StoredProcedure })
+                {
+                    cmd.Parameters.Add("@Name", SqlDbType.NVarChar, 50).Value = "Ann O'Hara";
+                    cmd.Parameters.Add("@Born", SqlDbType.DateTime).Value = new DateTime(1970, 5, 17, 8, 30, 0);
+                    var uc = cmd.Parameters.Add("@NewUC", SqlDbType.Int); uc.Direction = ParameterDirection.Output;
+                    var rc = cmd.Parameters.Add("@RC", SqlDbType.Int); rc.Direction = ParameterDirection.ReturnValue;
+                    cmd.ExecuteNonQuery();
+                    Assert.Equal(1, uc.Value);
+                    Assert.Equal(0, rc.Value);
+                }
+                using (var cmd = new SqlCommand("SELECT Name + N' (' + CONVERT(varchar(10), Born, 101) + ')' AS Label, Born, Active FROM tblContact WHERE Name LIKE @p", c))
+                {
+                    cmd.Parameters.AddWithValue("@p", "ann%");
+                    using (var rd = cmd.ExecuteReader())
+                    {
+                        Assert.True(rd.Read());
+                        Assert.Equal("Ann O'Hara (05/17/1970)", rd.GetString(0));
+                        Assert.Equal(new DateTime(1970, 5, 17, 8, 30, 0), rd.GetDateTime(1));
+                        Assert.True(rd.GetBoolean(2));
+                    }
+                }
+                var ds = new DataSet();
+                new SqlDataAdapter("SELECT * FROM tblContact", c).Fill(ds, "Contacts");
+                var t = ds.Tables["Contacts"];
+                Assert.Equal(typeof(int), t.Columns["ContactUC"].DataType);
+                Assert.Equal(typeof(DateTime), t.Columns["Born"].DataType);
+                Assert.Equal(typeof(bool), t.Columns["Active"].DataType);
+                Assert.Equal(typeof(decimal), t.Columns["Balance"].DataType);
+                Assert.Equal(12.5m, t.Rows[0]["Balance"]);
+            }
+        }
+
+        [Fact]
+        public void BadStatementGivesServerMessage()
+        {
+            using (var c = Open("master"))
+            {
+                var e = Assert.Throws<SqlException>(() => Exec(c, "SELECT * FROM tblMissing"));
+                Assert.Equal("Invalid object name 'tblMissing'.", e.Errors[0].Message);
+            }
+        }
+    }
+}
