@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
 	/// </summary>
 	internal class JNSAY : JNSAO
 	{
-		private			JNSAP  _mOwner		= null;
+		private			IScheduleDropDownParent  _mOwner		= null;
 		private			IntPtr lp_hWndActive = IntPtr.Zero;
 		private			bool m_bRestore		= false;
 		private			Timer m_tmUpdate;
@@ -62,7 +62,7 @@ namespace Janus.Windows.Schedule
 			xe				= itemHeight;
 
 			this.a(users);
-			_mOwner	= (Janus.Windows.Schedule.JNSAP)owner;
+			_mOwner	= (Janus.Windows.Schedule.IScheduleDropDownParent)owner;
 
 			lp_hWndActive		= JNSAN.azj(Handle, IntPtr.Zero);
 

@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule
 {
   internal class OwnerDropDownList : ScrollableBase
   {
-    private JNSAP dropOwner;
+    private IScheduleDropDownParent dropOwner;
     private JNSAM dropForm;
     internal bool isDropped;
     internal Schedule schedule;
@@ -202,10 +202,10 @@ namespace Janus.Windows.Schedule
       this.k().d(0);
       this.items = users;
       this.itemHeight = itemHeight;
-      this.ShowDropDown(rect, (JNSAP) owner);
+      this.ShowDropDown(rect, (IScheduleDropDownParent) owner);
     }
 
-    private void ShowDropDown(Rectangle rect, JNSAP owner)
+    private void ShowDropDown(Rectangle rect, IScheduleDropDownParent owner)
     {
       Cursor = Cursors.Arrow;
       Visible = false;

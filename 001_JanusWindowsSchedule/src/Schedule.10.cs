@@ -17,7 +17,7 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// A control that enables you to dispaly, create and modify appointments, events and other time driven things.
 	/// </summary>
-	public partial class Schedule : ScrollableBase, JNSAG, JNSAP, JNSAQ, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, System.ComponentModel.ISupportInitialize, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, JNSAH, Janus.Windows.Common.ITextBoxOwner
+	public partial class Schedule : ScrollableBase, IFormatStyleOwner, IScheduleDropDownParent, IScheduleOwner, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, System.ComponentModel.ISupportInitialize, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, IHourLayoutOwner, Janus.Windows.Common.ITextBoxOwner
 	{
 		#region public members
 		/// <summary>

@@ -18,11 +18,6 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// Represents a Schedule Control, that can be used to display business appointments.
 	/// </summary>
-	[DefaultProperty("Date")]
-	[DefaultEvent("AppointmentChanged")]
-	[Designer(typeof(ScheduleDesigner))]
-	[LicenseProvider(typeof(ScheduleLicenseProvider))]
-	[ToolboxItem(true), ListBindable(true)]
 	public partial class Schedule : ScrollableBase, IScheduleHost, IScheduleDropDownParent, IAppointmentContainer, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, IScheduleLayoutOwner, ITextBoxOwner
 	{
 		#region DragDrop events

@@ -14,7 +14,7 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// Represents a Schedule user control.
 	/// </summary>
-	public partial class Schedule : ScrollableBase, JNSAG, JNSAP, JNSAQ, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, JNSAH, ITextBoxOwner
+	public partial class Schedule : ScrollableBase, IFormatStyleOwner, IScheduleDropDownParent, IScheduleOwner, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, IHourLayoutOwner, ITextBoxOwner
 	{
 		protected override bool ProcessDialogKey(Keys keyData)
 		{

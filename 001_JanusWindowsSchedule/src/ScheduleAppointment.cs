@@ -8,7 +8,7 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// Encapsulates an appointment in a schedule.
 	/// </summary>
-	public partial class ScheduleAppointment : ICloneable, IJanusXmlLayoutsSupport, JNSAG
+	public partial class ScheduleAppointment : ICloneable, IJanusXmlLayoutsSupport, IFormatStyleOwner
 	{
 		#region Fields
 
@@ -371,7 +371,7 @@ namespace Janus.Windows.Schedule
 
 		#endregion
 
-		void JNSAG.InvalidateFormatStyleLayout()
+		void IFormatStyleOwner.InvalidateFormatStyleLayout()
 		{
 			// Changing the style of an occurrence first turns it into an exception, so the change
 			// does not reach every occurrence through the master.

@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule
     /// Represents an owner of the appointments in a <see cref="Schedule"/> control.
     /// </summary>
     [TypeConverter(typeof(Design.AppointmentOwnerConverter))]
-    public class ScheduleAppointmentOwner : Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, JNSAH
+    public class ScheduleAppointmentOwner : Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport, IHourLayoutOwner
     {
         #region IJanusXmlLayoutsSupport Members
 
@@ -388,13 +388,13 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        #region JNSAH Members
+        #region IHourLayoutOwner Members
 
         /// <summary>
         /// Marks the hour layout as invalid and redraws it; it does nothing until the owner is
         /// attached to a control.
         /// </summary>
-        void JNSAH.InvalidateHour()
+        void IHourLayoutOwner.InvalidateHour()
         {
             if (this.Schedule != null)
             {
@@ -404,9 +404,9 @@ namespace Janus.Windows.Schedule
         }
 
         #endregion
-        #region JNSAH Members
+        #region IHourLayoutOwner Members
 
-        Schedule JNSAH.Schedule
+        Schedule IHourLayoutOwner.Schedule
         {
             get
             {

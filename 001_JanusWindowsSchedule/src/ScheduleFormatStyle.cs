@@ -18,7 +18,7 @@ namespace Janus.Windows.Schedule
 	public class ScheduleFormatStyle : IJanusXmlLayoutsSupport, IJanusFormatStyle
 	{
 		#region Variables
-		internal JNSAG owner;
+		internal IFormatStyleOwner owner;
 		private Color backColor = Color.Empty;
 		private Color backColorGradient = Color.Empty;
         private BackgroundGradientMode backgroundGradientMode;
@@ -161,7 +161,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// Create a new instance of a ScheduleFormatStyle class.
 		/// </summary>
-		internal ScheduleFormatStyle(JNSAG owner, PredefinedStyle predefinedStyle)
+		internal ScheduleFormatStyle(IFormatStyleOwner owner, PredefinedStyle predefinedStyle)
 		{
 			this.owner = owner;
 			this.predefinedStyle = predefinedStyle;

@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule
     /// Provides specific formatting for an hour range in the calendar control.
     /// </summary>
     [TypeConverter(typeof(HourRangeConverter))]
-    public class ScheduleHourRange : JNSAG, IJanusXmlLayoutsSupport
+    public class ScheduleHourRange : IFormatStyleOwner, IJanusXmlLayoutsSupport
     {
         /// <summary>
         /// The defaults here (enabled, no key, Monday, 8:00 to 17:00) must match the fallbacks in
@@ -24,7 +24,7 @@ namespace Janus.Windows.Schedule
         private ScheduleFormatStyle formatStyle;
         private ScheduleFormatStyle alternatingFormatStyle;
         internal int opIndex = -1;
-        internal JNSAH owner = null;
+        internal IHourLayoutOwner owner = null;
 
         #region IJanusLayoutSupport Members
 
@@ -332,7 +332,7 @@ namespace Janus.Windows.Schedule
                 this.owner.InvalidateHour();
         }
 
-        Schedule JNSAG.Schedule
+        Schedule IFormatStyleOwner.Schedule
         {
             get 
             {
@@ -344,7 +344,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        void JNSAG.InvalidateFormatStyleLayout()
+        void IFormatStyleOwner.InvalidateFormatStyleLayout()
         {
             this.HourRangeInvalidate();
         }

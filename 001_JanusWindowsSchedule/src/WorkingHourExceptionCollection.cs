@@ -11,7 +11,7 @@ namespace Janus.Windows.Schedule
 	/// <seealso cref="ScheduleGroupFormatStyle.HourRange"/>
 	/// <seealso cref="ScheduleFormatStyle.HourRange"/>
 	[System.ComponentModel.TypeConverter(typeof(Janus.Windows.Schedule.Design.ExceptionConverter))]
-	public partial class WorkingHourException : JNSAH, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport
+	public partial class WorkingHourException : IHourLayoutOwner, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport
 	{
 		private DateRange m_dateRange;
 		#region ILayoutSerializationCallback Members
@@ -185,14 +185,14 @@ namespace Janus.Windows.Schedule
 		#endregion
 		#endregion
 
-		#region JNSAH Members
+		#region IHourLayoutOwner Members
 
-		Schedule JNSAH.Schedule
+		Schedule IHourLayoutOwner.Schedule
 		{
 			get	{return this.Schedule;}
 		}
 
-		void JNSAH.InvalidateHour()
+		void IHourLayoutOwner.InvalidateHour()
 		{
 			if (this.Schedule != null)
 			{
@@ -267,9 +267,9 @@ namespace Janus.Windows.Schedule
 
 		#endregion
 
-		private JNSAH m_owner = null;
+		private IHourLayoutOwner m_owner = null;
 
-		internal WorkingHourExceptionCollection(JNSAH owner) : base()
+		internal WorkingHourExceptionCollection(IHourLayoutOwner owner) : base()
 		{
 			m_owner = owner;
 		}

@@ -16,7 +16,7 @@ namespace Janus.Windows.Schedule.Design
         private Button okButton;
         private Button cancelButton;
 		private System.ComponentModel.Container components = null;
-        private JNSAQ context;
+        private IScheduleOwner context;
 
         internal JNSD()
 		{
@@ -40,7 +40,7 @@ namespace Janus.Windows.Schedule.Design
         /// Setting the context also gives the condition editor the schedule it belongs to, or
         /// clears it when the context is null.
         /// </summary>
-        internal JNSAQ Context {
+        internal IScheduleOwner Context {
             get { return context; }
             set {
                 context = value;
