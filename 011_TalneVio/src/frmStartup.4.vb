@@ -362,8 +362,8 @@ Partial Public Class frmStartup
 
     ''' <summary>
     ''' Returns 1 when the decrypted input equals "1" followed by the stored local key, and 0 when
-    ''' it equals "0" followed by that key. A CryptographicException also returns 0. Input matching
-    ''' neither ends the function without a Return, so the caller gets the Integer default, 0.
+    ''' it equals "0" followed by that key. Input matching neither, a CryptographicException or any
+    ''' other error returns -1.
     ''' </summary>
     Private Function CheckManualKeyOK(ByVal strToDecrypt As String) As Integer
 
@@ -392,11 +392,12 @@ Partial Public Class frmStartup
 
             End If
         Catch ex As System.Security.Cryptography.CryptographicException
-            Return 0
+            Return -1
         Catch ex As Exception
             ErrorHandling.HandleError(ex, "", False, False)
 
         End Try
+        Return -1
     End Function
 
     ''' <summary>
