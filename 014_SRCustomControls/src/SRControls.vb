@@ -211,8 +211,8 @@ Public Class SRTextBoxCurrency
     End Sub
 
     Private Sub SRTextBoxCurrency_ValueChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.ValueChanged
-        ' Zero counts as non-negative and shows in black.
-        If Me.Value < 0 Then
+        ' Zero and an empty box count as non-negative and show in black.
+        If Not IsDBNull(Me.Value) AndAlso Me.Value < 0 Then
 
             Me.ForeColor = System.Drawing.Color.Red
         Else
