@@ -118,7 +118,7 @@ namespace Janus.Windows.Schedule
 		internal ScheduleAppointment draggedAppointment;
 		private bool dragCopy;
 		private bool dragCanceled;
-		private AppointmentTextEditor appointmentEditor;
+		private JNSAC appointmentEditor;
 		internal ScheduleAppointment editedAppointment;
 		private DateRange dragRange;
 		private TimeSpan dragOffset;
@@ -476,7 +476,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (appointmentEditor != null)
 				{
-					return appointmentEditor.TextBox;
+					return appointmentEditor.solteza_vTextbox;
 				}
 				return null;
 			}
@@ -497,7 +497,7 @@ namespace Janus.Windows.Schedule
 					useDefaultMenu = value;
 					if (appointmentEditor != null)
 					{
-						TextBox textBox = appointmentEditor.TextBox;
+						TextBox textBox = appointmentEditor.solteza_vTextbox;
 						// When the flag is switched off, the shared default menu is removed from
 						// the editor's text box.
 						if (!useDefaultMenu && textBox.ContextMenu == DefaultContextMenu)
