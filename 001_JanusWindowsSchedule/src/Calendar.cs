@@ -66,7 +66,7 @@ namespace Janus.Windows.Schedule
 						LicenseManager.CurrentContext = new ScheduleDesignTimeLicenseContext();
 						
 						LicenseManager.LockContext(CALENDAR_LOCK_CONTEXT);						
-						this.m_License = (ScheduleLicenseProvider.SchedulerLicense)LicenseManager.Validate(typeof(Calendar), this);
+						this.m_License = (ScheduleLicenseProvider.ScheduleLicense)LicenseManager.Validate(typeof(Calendar), this);
 					}
 					finally
 					{
@@ -81,7 +81,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				this.m_License = (ScheduleLicenseProvider.SchedulerLicense)LicenseManager.Validate(typeof(Calendar), this);
+				this.m_License = (ScheduleLicenseProvider.ScheduleLicense)LicenseManager.Validate(typeof(Calendar), this);
 			}
 		}
 
@@ -4384,7 +4384,7 @@ namespace Janus.Windows.Schedule
 		private System.Windows.Forms.Timer subMonthTimer;
 		private MonthSelector monthSelector;
 		private CalendarMonth[,] months;
-		private ScheduleLicenseProvider.SchedulerLicense m_License;
+		private ScheduleLicenseProvider.ScheduleLicense m_License;
 		private Cursor cursorUsed;
 		private bool isInitialized;
 		private Janus.Windows.Schedule.Schedule schedule;
