@@ -175,7 +175,7 @@ namespace SqlServerStub
         {
             string m = e.Message; int i = m.IndexOf("'"); string msg = m.StartsWith("SQLite Error") && i > 0 ? m.Substring(i + 1).TrimEnd('.', '\'') : m;
             if (msg.StartsWith("no such table: ")) return "Invalid object name '" + msg.Substring(15).Replace("main.", "") + "'.";
-            if (msg.StartsWith("no such column: ")) return "Invalid column name '" + msg.Substring(16).Split('.').Last() + "'.";
+            if (msg.StartsWith("no such column: ")) { int cut = msg.IndexOf(" - should"); return "Invalid column name '" + (cut > 0 ? msg.Substring(16, cut - 16) : msg.Substring(16)).Split('.').Last().Trim('"') + "'."; }
             if (msg.StartsWith("UNIQUE constraint failed")) return "Violation of PRIMARY KEY or UNIQUE KEY constraint. Cannot insert duplicate key (" + msg.Substring(26) + ").";
             if (msg.StartsWith("NOT NULL constraint failed: ")) return "Cannot insert the value NULL into column '" + msg.Substring(28).Split('.').Last() + "'; column does not allow nulls. INSERT fails.";
             return msg;
@@ -295,7 +295,7 @@ namespace SqlServerStub
                 var pd = pars[k]; object v;
                 if (bound[k] >= 0 && (args[bound[k]].Sql != null || args[bound[k]].Name == null || values[bound[k]] != null || args[bound[k]].Output)) v = values[bound[k]];
                 else if (pd.Sql != null) v = Eval(pd.Sql, pd.Vars, f);
-                else throw new SqlError(201, "Procedure or function '" + name + "' expects parameter '" + pd.Name + "', which was not supplied.");
+                else throw new SqlError(201, "Procedure or function '" + name + "' expects parameter '" + pd.Display + "', which was not supplied.");
                 f.Vars[pd.Name] = new Var { Type = pd.Type, Value = Values.To(pd.Type, v) };
             }
             var tempsBefore = TempTables(); bool savedNoCount = noCount;
@@ -655,14 +655,22 @@ namespace SqlServerStub
                 if (capture != null) { capture.AddRange(rows); return; }
                 var cols = new List<Column>();
                 var schema = rd.GetSchemaTable();
-                bool staticTypes = s.Types != null && s.Types.Count == n && !s.Types.Contains("*");
+                // static types by position: items before the first * from the front, after the last * from the back
+                Func<int, string> staticType = i =>
+                {
+                    if (s.Types == null) return null;
+                    int first = s.Types.IndexOf("*"), last = s.Types.LastIndexOf("*");
+                    if (first < 0) return s.Types.Count == n ? s.Types[i] : null;
+                    if (i < first) return s.Types[i];
+                    int fromEnd = n - i; return fromEnd <= s.Types.Count - 1 - last ? s.Types[s.Types.Count - fromEnd] : null;
+                };
                 for (int i = 0; i < n; i++)
                 {
                     var sr = schema.Rows[i];
                     string table = sr["BaseTableName"] as string, baseCol = sr["BaseColumnName"] as string;
                     ColInfo ci = table == null ? null : Columns(table)?.FirstOrDefault(x => x.Name.Equals(baseCol, StringComparison.OrdinalIgnoreCase));
                     string type = ci != null ? ci.Type : null;
-                    if (Values.Tds(type, 0) == null) type = staticTypes ? s.Types[i] : null;
+                    if (Values.Tds(type, 0) == null) type = staticType(i);
                     if (type != null && type.StartsWith("col:")) type = null;
                     int maxLen = 0;
                     bool anyLong = false, anyDouble = false, anyText = false, anyBlob = false, big = false;

@@ -213,10 +213,9 @@ namespace SqlServerStub
                     uint ticks = (uint)Math.Round((d - basis.AddDays(days)).TotalMilliseconds * 0.3);
                     B(8); w.Write(days); w.Write(ticks); break;
                 case 0x6A:
-                    decimal dv = decimal.Round(Values.ToDecimal(v), t.Scale);
-                    int[] bits = decimal.GetBits(dv); int sc = (bits[3] >> 16) & 0xFF;
-                    decimal mag = Math.Abs(dv); for (int s = sc; s < t.Scale; s++) mag *= 10m;
-                    bits = decimal.GetBits(decimal.Truncate(mag * 1m));
+                    decimal dv = decimal.Round(Values.ToDecimal(v), t.Scale), mag = Math.Abs(dv);
+                    for (int s = 0; s < t.Scale; s++) mag *= 10m;
+                    int[] bits = decimal.GetBits(decimal.Truncate(mag));
                     B(17); B(dv < 0 ? (byte)0 : (byte)1); w.Write(bits[0]); w.Write(bits[1]); w.Write(bits[2]); w.Write(0);
                     break;
                 case 0x24: B(16); w.Write(Values.ToGuid(v).ToByteArray()); break;

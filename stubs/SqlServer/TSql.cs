@@ -120,7 +120,7 @@ namespace SqlServerStub
     }
 
     public class ExecArg { public string Name; public string Sql; public List<string> Vars = new List<string>(); public bool Output; public string OutVar; }
-    public class Decl { public bool Output; public string Name, Type, Sql; public List<string> Vars = new List<string>(); public List<string> Columns; }
+    public class Decl { public bool Output; public string Display, Name, Type, Sql; public List<string> Vars = new List<string>(); public List<string> Columns; }
 
     public class Parser
     {
@@ -170,7 +170,7 @@ namespace SqlServerStub
             if (Cur.K == K.Var)
                 do
                 {
-                    var d = new Decl { Name = Cur.S.ToLowerInvariant() }; p++; Accept("AS");
+                    var d = new Decl { Name = Cur.S.ToLowerInvariant(), Display = Cur.S }; p++; Accept("AS");
                     vars = d.Vars; d.Type = TypeName(); Accept("VARYING");
                     if (AcceptOp("=")) { string ty; d.Sql = Expr(out ty); }
                     if (Accept("OUTPUT") || Accept("OUT")) d.Output = true;
@@ -331,6 +331,7 @@ namespace SqlServerStub
                 {
                     d.Type = TypeName();
                     if (AcceptOp("=")) { vars = d.Vars; string ty; d.Sql = Expr(out ty); }
+                    if (Accept("OUTPUT") || Accept("OUT")) d.Output = true;
                 }
                 VarTypes[d.Name] = d.Type;
                 s.Decls.Add(d);
@@ -881,7 +882,7 @@ namespace SqlServerStub
                 }
                 else
                 {
-                    Expect("SELECT"); sb.Append("SELECT ");
+                    Expect("SELECT"); sb.Append("SELECT "); PreScope();
                     if (Accept("DISTINCT")) sb.Append("DISTINCT "); else Accept("ALL");
                     if (Accept("TOP"))
                     {
@@ -935,6 +936,38 @@ namespace SqlServerStub
             if (Is("FOR") && (Peek().U == "BROWSE" || Peek().U == "XML")) throw new SqlError(40000, "FOR " + Peek().S + " is not supported by this server.");
             if (Accept("OPTION")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
             return sb.ToString();
+        }
+
+        // the tables of this SELECT's FROM, read ahead so that the select list's column types resolve
+        void PreScope()
+        {
+            int save = p, depth = 0;
+            try
+            {
+                while (Cur.K != K.End)
+                {
+                    if (IsOp("(")) depth++;
+                    else if (IsOp(")")) { if (--depth < 0) return; }
+                    else if (depth == 0 && (Is("UNION") || IsOp(";") || (Cur.U != null && StatementStart.Contains(Cur.U) && !Is("SELECT")))) return;
+                    else if (depth == 0 && Is("FROM")) break;
+                    p++;
+                }
+                if (!Is("FROM")) return;
+                p++;
+                while (Cur.K == K.Id)
+                {
+                    var parts = new List<string> { Cur.S }; p++;
+                    while (AcceptOp(".")) { if (Cur.K == K.Id) { parts.Add(Cur.S); p++; } }
+                    string table = parts.Last(); Accept("AS");
+                    string alias = Cur.K == K.Id && (Cur.Quoted || !Reserved.Contains(Cur.U)) ? t[p++].S : table;
+                    if (db.Columns(table) != null) scope.Add(new KeyValuePair<string, string>(alias, table));
+                    if (Is("WITH") || IsOp("(")) { while (Cur.K != K.End && !IsOp(")")) p++; p++; }
+                    if (Accept("ON")) { int d = 0; while (Cur.K != K.End && !(d == 0 && (Is("INNER") || Is("LEFT") || Is("RIGHT") || Is("JOIN") || Is("FULL") || Is("CROSS") || Is("WHERE") || IsOp(",") || IsOp(")")))) { if (IsOp("(")) d++; else if (IsOp(")")) d--; p++; } }
+                    if (!(AcceptOp(",") || Accept("JOIN") || ((Accept("INNER") || Accept("CROSS") || ((Accept("LEFT") || Accept("RIGHT") || Accept("FULL")) && (Accept("OUTER") || true))) && Accept("JOIN")))) break;
+                }
+            }
+            catch (SqlError) { }
+            finally { p = save; }
         }
 
         static bool IsColumnRef(string e)
@@ -1036,6 +1069,7 @@ namespace SqlServerStub
 
         string Arith(string a, string ta, string op, string b, string tb, out string type)
         {
+            ta = Resolve(ta); tb = Resolve(tb);
             string ba = Values.BaseType(Resolve(ta)), bb = Values.BaseType(Resolve(tb));
             if (op == "+")
             {
@@ -1056,7 +1090,7 @@ namespace SqlServerStub
             while (Cur.K == K.Op && (Cur.S == "*" || Cur.S == "/" || Cur.S == "%"))
             {
                 string op = Cur.S; p++; string tb; string b = Unary(out tb);
-                string w = Values.Wider(type, tb);
+                string w = Values.Wider(Resolve(type), Resolve(tb));
                 if (op == "/" && !(Values.BaseType(w) == "int" || Values.BaseType(w) == "bigint" || Values.BaseType(w) == "bit")) a = "(CAST(" + a + " AS REAL) / " + b + ")";
                 else a = "(" + a + " " + op + " " + b + ")";
                 type = w;

@@ -47,7 +47,7 @@ namespace SqlServerStub
         public static string Wider(string a, string b)
         {
             int ia = Array.IndexOf(NumOrder, BaseType(a)), ib = Array.IndexOf(NumOrder, BaseType(b));
-            if (ia < 0 && ib < 0) return a == null || a.StartsWith("col:") ? null : a;
+            if (ia < 0 || ib < 0) return null;
             string r = ia >= ib ? a : b;
             return BaseType(r) == "bit" || BaseType(r) == "tinyint" || BaseType(r) == "smallint" ? "int" : r;
         }
