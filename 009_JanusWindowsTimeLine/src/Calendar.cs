@@ -23,19 +23,19 @@ namespace Janus.Windows.TimeLine
 
 		IContainer components;
 		internal System.Windows.Forms.Timer autoScrollTimer;
-		internal JNSAF monthDropDown;
-		private JNSAD[,] dtps;
+		internal MonthScroller monthDropDown;
+		private CalendarMonth[,] dtps;
 		protected TimeLine timeLine;
 		internal Font font;
 		private Color blendColor = SystemColors.Window;
 		private float defaultBlend;
 		private Appearance headerAppearance = Appearance.Light3D;
-		private JNSAD hotMonth;
-		private JNSAD pressedMonth;
+		private CalendarMonth hotMonth;
+		private CalendarMonth pressedMonth;
 		private Brush backBrush;
 		private Brush dayHeaderBrush;
 		private Pen gridPen;
-		private JNSU helper;
+		private HeaderPainter helper;
 		private Font weekNumberFont;
 		private bool weekNumbers;
 		private int headerHeight;
@@ -49,7 +49,7 @@ namespace Janus.Windows.TimeLine
 		private BorderStyle borderStyle = BorderStyle.Flat;
 		private int columns;
 		private int rows;
-		private JNSAD sampleMonth = new JNSAD();
+		private CalendarMonth sampleMonth = new CalendarMonth();
 		private string[] dayNames = new String[7];
 		private DayOfWeek firstDayOfWeek = DayOfWeek.Monday;
 		private DayOfWeekAbbreviation dayOfWeekAbbreviation = DayOfWeekAbbreviation.UseFirstLetter;
@@ -293,10 +293,10 @@ namespace Janus.Windows.TimeLine
 			autoScrollTimer.Interval = 200;
 		}
 
-		private JNSAF CreateStyle()
+		private MonthScroller CreateStyle()
 		{
 			// Asserts unmanaged-code permission while building the Office 2007 style. If that is
-			// refused, a plain JNSAF is returned. RevertAssert in finally always removes the
+			// refused, a plain MonthScroller is returned. RevertAssert in finally always removes the
 			// assertion.
 			System.Security.Permissions.SecurityPermission perm = new System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
 			perm.Assert();
@@ -306,7 +306,7 @@ namespace Janus.Windows.TimeLine
 			}
 			catch (System.Security.SecurityException)
 			{
-				return new JNSAF();
+				return new MonthScroller();
 			}
 			finally
 			{
@@ -314,7 +314,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private JNSAF CreateOffice12Style()
+		private MonthScroller CreateOffice12Style()
 		{
 			return new JNSAQ();
 		}
@@ -414,7 +414,7 @@ namespace Janus.Windows.TimeLine
 		protected override void OnMouseLeave(EventArgs e)
 		{
 			base.OnMouseLeave (e);
-			SetCurrent( (JNSAD)null );
+			SetCurrent( (CalendarMonth)null );
 			CurrentButton = null;
 		}
 		#endregion
@@ -524,7 +524,7 @@ namespace Janus.Windows.TimeLine
 			// Releasing over a day cell closes the drop-down and accepts the date.
 			if ( ClientRectangle.Contains( e.X, e.Y ) )
 			{
-				JNSAE dayInfo = GetDayInfoAt( e.X, e.Y, false );
+				CalendarDay dayInfo = GetDayInfoAt( e.X, e.Y, false );
 				if ( dayInfo != null )
 				{
 					this.UnDrop( false );
@@ -600,7 +600,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			JNSAD day;
+			CalendarMonth day;
 			try 
 			{
 				// Any exception while locating the header under the pointer ends the handler,
@@ -622,7 +622,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				this.SetCurrent( (JNSAD)null );
+				this.SetCurrent( (CalendarMonth)null );
 			}
 
 		}
@@ -673,7 +673,7 @@ namespace Janus.Windows.TimeLine
 
 				// The inner header area shrinks by 12 pixels on each side, so clicks on the arrow
 				// zones do not open the month list.
-				JNSAD day = this.GetDateAtHeader( e.X, e.Y, true );
+				CalendarMonth day = this.GetDateAtHeader( e.X, e.Y, true );
 				Point ptVar;
 				if ( day!=null )
 				{
@@ -704,7 +704,7 @@ namespace Janus.Windows.TimeLine
 					{
 						if (IsThemed)
 						{
-							this.helper = new JNSU(null, null, HeaderFormatStyle.ForeColor);	
+							this.helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);	
 							monthDropDown.ts = this.helper.l;		
 							this.helper.apt();	
 							this.helper = null;		
@@ -722,7 +722,7 @@ namespace Janus.Windows.TimeLine
 					return;
 				}
 
-				JNSAE dayInfo = this.GetDayInfoAt( e.X, e.Y, true );
+				CalendarDay dayInfo = this.GetDayInfoAt( e.X, e.Y, true );
 				if  ( dayInfo != null && dayInfo.b() )
 				{
 					this.CurrentDate = dayInfo.a();
@@ -750,11 +750,11 @@ namespace Janus.Windows.TimeLine
 			return null;
 		}
 
-		internal JNSAE GetDayInfoAt( int x, int y, bool inner )
+		internal CalendarDay GetDayInfoAt( int x, int y, bool inner )
 		{
 			int row, col;
-			JNSAD italicInfo;
-			JNSAE t;
+			CalendarMonth italicInfo;
+			CalendarDay t;
 
 			try
 			{
@@ -819,7 +819,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (this.helper == null) 
 				{
-					this.helper = new JNSU(null, null, HeaderFormatStyle.ForeColor);	
+					this.helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);	
 				}
 
 
@@ -854,7 +854,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private void SetCurrent( JNSAD day )
+		private void SetCurrent( CalendarMonth day )
 		{
 			// Hover highlighting of month headers applies only when themed or when
 			// HeaderAppearance is PopUp.
@@ -876,7 +876,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private void SetPressed( JNSAD day )
+		private void SetPressed( CalendarMonth day )
 		{
 			if ( this.IsThemed  )
 			{
@@ -944,7 +944,7 @@ namespace Janus.Windows.TimeLine
 				for (row = 0; row < this.rows; row++)
 				{
 
-					JNSAD italicInfo = dtps[row, 0];
+					CalendarMonth italicInfo = dtps[row, 0];
 
 					left = italicInfo.a().Left;
 
@@ -966,7 +966,7 @@ namespace Janus.Windows.TimeLine
 					{
 						if (helper == null)
 						{
-							helper = new JNSU(null, null, HeaderFormatStyle.ForeColor);
+							helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);
 						}
 					}
 
@@ -1136,7 +1136,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private Brush GetBackBrush(JNSAD italicInfo, Rectangle rect, TimeLineFormatStyle backStyle)
+		private Brush GetBackBrush(CalendarMonth italicInfo, Rectangle rect, TimeLineFormatStyle backStyle)
 		{
 			// The brush is built one pixel wider on each side than the cell it fills.
 			rect.Inflate(1, 0);
@@ -1158,13 +1158,13 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private JNSAD GetDateAtHeader( int x, int y, bool inner )
+		private CalendarMonth GetDateAtHeader( int x, int y, bool inner )
 		{
 			for (int row = 0; row < this.rows; row++)
 			{
 				for (int col = 0; col < this.columns; col++)
 				{
-					JNSAD italicInfo = this.dtps[row, col];
+					CalendarMonth italicInfo = this.dtps[row, col];
 					Rectangle headerRect = italicInfo.a();
 					if ( inner )
 					{
@@ -1180,7 +1180,7 @@ namespace Janus.Windows.TimeLine
 			return null;
 		}
 
-		private JNSAD GetRowInfoAt( int x, int y )
+		private CalendarMonth GetRowInfoAt( int x, int y )
 		{
 			try
 			{
@@ -1189,7 +1189,7 @@ namespace Janus.Windows.TimeLine
 				{
 					for (int col = 0; col < this.columns; col++)
 					{
-						JNSAD italicInfo = this.dtps[row, col];
+						CalendarMonth italicInfo = this.dtps[row, col];
 						Rectangle headerRect = italicInfo.b();
 						if (headerRect.Contains(x, y))
 						{
@@ -1231,7 +1231,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private Brush GetDayBrush(JNSAE info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
+		private Brush GetDayBrush(CalendarDay info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
 		{
 			// Precedence: selected, then trailing, then normal weekday style.
 			if ( isSelected )
@@ -1245,7 +1245,7 @@ namespace Janus.Windows.TimeLine
 				return	weekDay.a(info.a());
 		}
 
-		private Font GetDayFont(JNSAE info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
+		private Font GetDayFont(CalendarDay info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
 		{
 			Font font = null;
 			if (isSelected)
@@ -1263,7 +1263,7 @@ namespace Janus.Windows.TimeLine
 			return font;
 		}
 
-		private Brush GetTextBrush( JNSAE info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
+		private Brush GetTextBrush( CalendarDay info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
 		{
 			// Dates that are not valid (outside the limits) are always drawn in GrayText, whatever
 			// their state.
@@ -1283,7 +1283,7 @@ namespace Janus.Windows.TimeLine
 			return weekDay.a(ForeColor);
 		}
 
-		private void DayInRect(Graphics g, JNSAD info) 
+		private void DayInRect(Graphics g, CalendarMonth info) 
 		{
 			System.DayOfWeek day = this.GetFirstDayOfWeek( FirstDayOfWeek );
 			StringFormat drawFormat = new StringFormat();
@@ -1312,7 +1312,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// First draws the seven weekday headings with a grid line under each, then the 6x7
 				// grid of days.
-				JNSAE info2 = info.aqc(num3);
+				CalendarDay info2 = info.aqc(num3);
 				Rectangle headerRect = info2.a();
 				headerRect.Height = headerRect.Height-1;
 				g.DrawLine(gridPen, headerRect.Left, headerRect.Bottom, headerRect.Right, headerRect.Bottom);
@@ -1335,7 +1335,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// A day is selected only when it matches currentDate and the date has not been
 					// cleared.
-					JNSAE dayInfo = info.a(more, index);
+					CalendarDay dayInfo = info.a(more, index);
 					if (dayInfo.a() == this.currentDate && !this.dateCleared)
 					{
 						isSelected = true;
@@ -1411,7 +1411,7 @@ namespace Janus.Windows.TimeLine
 					// Alignment is switched to Near just for the week number and restored below,
 					// because the same StringFormat is reused for the day cells.
 					drawFormat.Alignment = StringAlignment.Near;
-					JNSAE info4 = info.a(more, 6);
+					CalendarDay info4 = info.a(more, 6);
 					// The week number is taken from the row's last cell. If that cell is not valid
 					// (a row holding only leading days), the first cell is used instead.
 					if (!info4.c())
@@ -1626,7 +1626,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private void DrawDataText(Graphics g, Rectangle rect, JNSAD italicInfo, TimeLineFormatStyle style, bool deflate )
+		private void DrawDataText(Graphics g, Rectangle rect, CalendarMonth italicInfo, TimeLineFormatStyle style, bool deflate )
 		{
 			ScrollBarStyle scrollButtons = new ScrollBarStyle();
 			scrollButtons.ControlColor = style.BackColor;
@@ -1641,7 +1641,7 @@ namespace Janus.Windows.TimeLine
 			scrollButtons = null;
 		}
 
-		private void DataInRect(Graphics g, JNSAD italicInfo, Rectangle rect, TimeLineFormatStyle style)
+		private void DataInRect(Graphics g, CalendarMonth italicInfo, Rectangle rect, TimeLineFormatStyle style)
 		{
 
 			this.DrawStringFromLeft(g, 
@@ -1752,7 +1752,7 @@ namespace Janus.Windows.TimeLine
 				{
 					return;
 				}
-				this.sampleMonth = new JNSAD();
+				this.sampleMonth = new CalendarMonth();
 
 				Graphics g = CreateGraphics();
 				g.PageUnit = GraphicsUnit.Pixel;
@@ -2048,7 +2048,7 @@ namespace Janus.Windows.TimeLine
 
 		private void DataInformationChange(bool partChange)
 		{
-			JNSAD cs;
+			CalendarMonth cs;
 			bool isBeforeRowFirst;
 			bool isAfterRowLast;
 
@@ -2155,7 +2155,7 @@ namespace Janus.Windows.TimeLine
 
 		private void ClearItemBoldedDates()
 		{
-			JNSAE dayInfo = null;
+			CalendarDay dayInfo = null;
 			if (boldedItemDates != null)
 			{
 				foreach (DateTime date in boldedItemDates)
@@ -2179,7 +2179,7 @@ namespace Janus.Windows.TimeLine
 			boldedItemDates = new ArrayList();
 			new ArrayList((ICollection)timeLine.Items);
 			DateTime date = displayRange.Start;
-			JNSAE dayInfo;
+			CalendarDay dayInfo;
 			foreach (TimeLineItem item in timeLine.Items)
 			{
 				// Only items starting inside the displayed range are considered.
@@ -2276,8 +2276,8 @@ namespace Janus.Windows.TimeLine
 		{
 			try
 			{
-				JNSAD month;
-				JNSAE dayInfo;
+				CalendarMonth month;
+				CalendarDay dayInfo;
 				for (int index = 0; index < boldedDates.Length; index++)
 				{
 					DateTime date = boldedDates[index];
@@ -2331,7 +2331,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private JNSAD GetDateInfo(DateTime day)
+		private CalendarMonth GetDateInfo(DateTime day)
 		{
 			// DateTime.MinValue means no date and never matches a cell.
 			if (day == DateTime.MinValue)
@@ -2347,7 +2347,7 @@ namespace Janus.Windows.TimeLine
 			{
 				for (int col = 0; col < columns; col++)
 				{
-					JNSAD month = dtps[row, col];
+					CalendarMonth month = dtps[row, col];
 					if (day >= month.a().Start)
 					{
 						if (day <= month.a().End)
@@ -2399,7 +2399,7 @@ namespace Janus.Windows.TimeLine
 		/// and y-coordinates given. DateTime.MinValue if no date exists at the given coordinates.</returns>
 		public DateTime GetDateAt(int x, int y) 
 		{
-			JNSAE info = this.GetDayInfoAt( x, y, true );
+			CalendarDay info = this.GetDayInfoAt( x, y, true );
 
 			if ( info!=null )
 			{
@@ -2433,7 +2433,7 @@ namespace Janus.Windows.TimeLine
 		#endregion
 
 		#region GetDateInfOf
-		private JNSAE GetDayInfoOf(DateTime day)
+		private CalendarDay GetDayInfoOf(DateTime day)
 		{
 			if (day == DateTime.MinValue)
 			{
@@ -2445,7 +2445,7 @@ namespace Janus.Windows.TimeLine
 				return null;
 			}
 
-			JNSAD info = this.GetDateInfo(day);
+			CalendarMonth info = this.GetDateInfo(day);
 
 			if (info!=null)
 			{
@@ -2459,7 +2459,7 @@ namespace Janus.Windows.TimeLine
 
 		private void InvalidateDate( DateTime dt )
 		{
-			JNSAE info = this.GetDayInfoOf( dt );
+			CalendarDay info = this.GetDayInfoOf( dt );
 
 			if ( info != null )
 			{

@@ -7,7 +7,7 @@ namespace Janus.Windows.TimeLine {
 /// caller.
 /// </summary>
 internal class DropDownForm : Form {
-  public DropDownDeactivateHandler DeactivateHandler;
+  public JNSAB DeactivateHandler;
   public DropDownForm() {
     this.InitializeComponent();
   }

@@ -7,7 +7,7 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Represents a month list drop down.
 	/// </summary>
-	internal class JNSAQ : JNSAF
+	internal class JNSAQ : MonthScroller
 	{
 		IntPtr parenthWnd_ = IntPtr.Zero;
 

@@ -84,7 +84,7 @@ namespace Janus.Windows.TimeLine
 				// is passed to b with -1 instead.
 				if ( yz.Count > 0 && aeo != null )
 				{
-					JNSQ row = aeo;
+					RowInfo row = aeo;
 					if ( row.a() != RowType.Group )
 					{
 						// adm takes the non-group row before g() replaces it. If g() yields null,
@@ -557,7 +557,7 @@ namespace Janus.Windows.TimeLine
 			return 0;
 		}
 
-		internal void b( JNSQ row )
+		internal void b( RowInfo row )
 		{
 			TimeLineGroupRow selectedGroup = abf.a( row.a().b() );
 			if ( aca )
@@ -676,7 +676,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			Point pt = PointToClient( Cursor.Position );
-			JNSQ row = this.a( pt.X, pt.Y );
+			RowInfo row = this.a( pt.X, pt.Y );
 
 			if ( row != null )
 			{

@@ -416,7 +416,7 @@ namespace Janus.Windows.TimeLine
 			}
 			int rowTop = ColumnsLabelBarHeight + this.ClientRectangle.Top + 1;
 			int startingY = rowTop;
-			RowOfRowsInfo previousRow = null;
+			RowInfo previousRow = null;
 			bool groupRowIsThemed = IsThemed(ThemedArea.GroupRows);
 			bool rowHeaderIsThemed = IsThemed(ThemedArea.RowHeader);
 			TimeLineFormatStyle defaultRowHeaderStyle = new TimeLineFormatStyle(
@@ -430,7 +430,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle visualStyleGroupRow = GetVisualStyle(ThemedArea.GroupRows);
 			VisualStyle visualStyleRowHeader = GetVisualStyle(ThemedArea.RowHeader);
 
-			foreach (RowOfRowsInfo currentRow in aap)
+			foreach (RowInfo currentRow in aap)
 			{
 				// Rows below the client area get empty bounds so they keep no stale position.
 				if (rowTop > ClientRectangle.Bottom)
@@ -528,7 +528,7 @@ namespace Janus.Windows.TimeLine
 		/// Fills the indent to the left of a row with its parent group's style and draws the level
 		/// separators. Nothing is drawn for level 0.
 		/// </summary>
-		internal void PaintRowBackground(System.Drawing.Graphics g, Rectangle r, RowOfRowsInfo currentRow, int top,
+		internal void PaintRowBackground(System.Drawing.Graphics g, Rectangle r, RowInfo currentRow, int top,
 			int level, bool groupRowIsThemed, TimeLineFormatStyle formatStyle, bool hasBorder)
 		{
 
@@ -846,7 +846,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
-				RowOfRowsInfo parentRow = GetRowInfo(item.GroupRow);
+				RowInfo parentRow = GetRowInfo(item.GroupRow);
 				if (parentRow != null && parentRow.Type == RowType.Record && parentRow.ParentRow.RowInfo != null)
 				{
 					parentRow = parentRow.ParentRow.RowInfo;
@@ -856,7 +856,7 @@ namespace Janus.Windows.TimeLine
 			return null;
 		}
 
-		internal TimeLineGroupRow GetGroupRow(object value, int index, object parentValue, IndexedRowInfo parentRowInfo)
+		internal TimeLineGroupRow GetGroupRow(object value, int index, object parentValue, RowInfo parentRowInfo)
 		{
 			// Matches by level and value. When parentRowInfo is given, only a group row under that
 			// same parent counts. Otherwise the first match is returned.
@@ -884,7 +884,7 @@ namespace Janus.Windows.TimeLine
 		internal TimeLineGroupRow GetGroupRow(
 			object value,
 			int index,
-			RowOfRowsInfo parentrow)
+			RowInfo parentrow)
 		{
 			// A Grid row is treated as having no parent.
 			if (parentrow != null && parentrow.Type == RowType.Grid)
@@ -896,7 +896,7 @@ namespace Janus.Windows.TimeLine
 			{
 				parentValue = parentrow.ParentRow.Value;
 			}
-			IndexedRowInfo parentRowInfo = null;
+			RowInfo parentRowInfo = null;
 			if (parentrow != null)
 			{
 				parentRowInfo = parentrow.ParentInfo;
@@ -1142,9 +1142,9 @@ namespace Janus.Windows.TimeLine
 		/// button. It also writes top into the row's bounds and sets ButtonLocation.
 		/// </summary>
 		internal void PaintRowHeader(System.Drawing.Graphics g,
-			int top, int currentYCanPaint, RowOfRowsInfo currentRow,
+			int top, int currentYCanPaint, RowInfo currentRow,
 			TimeLineGroupRow baseRow, 
-			RowOfRowsInfo previousRow, StringFormat stringFormat,
+			RowInfo previousRow, StringFormat stringFormat,
 			bool rowHeaderIsThemed, VisualStyle visualStyle,
 			TimeLineFormatStyle formatStyle,
 			Rectangle viewRectangle)

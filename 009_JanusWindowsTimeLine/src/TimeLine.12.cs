@@ -22,9 +22,9 @@ namespace Janus.Windows.TimeLine
 		/// by ael pixels. With ael = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
 		/// sits at x + 45.
 		/// </summary>
-		internal void a(Graphics graphics, Rectangle rectangle, int number, JNSQ jnsq, StringFormat stringFormat, JNSQ jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
+		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
-			JNSR collection = jnsq.a().b();
+			RowInfoCollection collection = jnsq.a().b();
 			int num = group.Index;
 			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
 			
@@ -715,7 +715,7 @@ namespace Janus.Windows.TimeLine
 					{
 						bitmap2.MakeTransparent(Color.Magenta);
 					}
-					this.acp = new JNSU(image, bitmap2, SystemColors.ControlText);
+					this.acp = new HeaderPainter(image, bitmap2, SystemColors.ControlText);
 				}
 				if (this.a(area) == VisualStyle.Office2003)
 				{

@@ -7,7 +7,6 @@ using System.Resources;
 using System.Windows.Forms;
 using System.Xml.Serialization;
 using Janus.Windows.Common;
-using Janus.Windows.Common.Collections;
 using Janus.Windows.Common.Layouts;
 using Janus.Windows.TimeLine.Design;
 

@@ -1023,7 +1023,7 @@ namespace Janus.Windows.TimeLine
                 ze.RemoveAt(item.ajl);
                 if (aaq != null)
                 {
-                    JNSX row = aaq.b(item.ajl);
+                    RowNode row = aaq.b(item.ajl);
                     if (row != null)
                     {
                         aaq.b(row);
@@ -1111,7 +1111,7 @@ namespace Janus.Windows.TimeLine
                 aae = false;
                 if (aaq != null)
                 {
-                    JNSX row = aaq.a(item.ajm);
+                    RowNode row = aaq.a(item.ajm);
                     if (row != null && (!row.apw() || yz.Count <= 0))
                     {
                         row.apx();
@@ -1141,7 +1141,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            JNSX row = aaq.a(index);
+            RowNode row = aaq.a(index);
             // A row is refreshed when apw() is false or when there are no groups. Without groups
             // it goes back through c, and with groups through d, as in AddItemRow.
             if (row != null && (!row.apw() || yz.Count <= 0))
@@ -1228,7 +1228,7 @@ namespace Janus.Windows.TimeLine
         {
             if (aai != null)
             {
-                JNSX row = new JNSX(aai, RowType.Record, item, false);
+                RowNode row = new RowNode(aai, RowType.Record, item, false);
                 if (yz.Count > 0)
                 {
                     aaq.a(row);
@@ -1307,7 +1307,7 @@ namespace Janus.Windows.TimeLine
                             TimeLineItem deletedItem = abe[e.NewIndex];
                             if (aaq != null)
                             {
-                                JNSX row = aaq.b(e.NewIndex);
+                                RowNode row = aaq.b(e.NewIndex);
                                 if (row != null)
                                 {
                                     aaq.b(row);

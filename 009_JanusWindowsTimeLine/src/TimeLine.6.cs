@@ -33,7 +33,7 @@ namespace Janus.Windows.TimeLine
             if (_groups.Count > 0 && _mainGroupRow != null)
             {
                 TimeLineGroupRow groupRow = null;
-                foreach (JNSX c in _mainGroupRow.ChildRows)
+                foreach (RowNode c in _mainGroupRow.ChildRows)
                 {
                     if (c.Type == RowType.Group)
                     {
@@ -67,11 +67,11 @@ namespace Janus.Windows.TimeLine
         private void FillData()
         {
             this._rowHotted = null;
-            this._mainGroupRow = new JNSX(this, RowType.SourceRow, null, true);
-            JNSX _parentRow = null;
+            this._mainGroupRow = new RowNode(this, RowType.SourceRow, null, true);
+            RowNode _parentRow = null;
             foreach (TimeLineItem item in _itemsDataBound)
             {
-                _parentRow = new JNSX(this._mainGroupRow, RowType.Record, item, false);
+                _parentRow = new RowNode(this._mainGroupRow, RowType.Record, item, false);
                 // One cached value per group, stored at the group's _index. The array length
                 // equals _groups.Count, so every _index must be below it.
                 item.CachedFieldValues = new object[_groups.Count];
@@ -90,12 +90,12 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                _gs = new JNSR();
+                _gs = new RowInfoCollection();
             }
             // Sorting runs after all record rows are added and before formatting, which walks
             // ChildRows in their final order.
             _mainGroupRow.ChildRows.AddSortRows();
-            this._sourceGroupRow = new JNSQ(RowType.SourceRow, _mainGroupRow, null);
+            this._sourceGroupRow = new RowInfo(RowType.SourceRow, _mainGroupRow, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
             Graphics g1 = this.CreateGraphics();
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
@@ -256,7 +256,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            foreach (JNSQ gr in _gs)
+            foreach (RowInfo gr in _gs)
             {
                 if (gr.Type == RowType.Group)
                 {
@@ -277,7 +277,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            foreach (JNSQ gr in _gs)
+            foreach (RowInfo gr in _gs)
             {
                 if (gr.Type == RowType.Group)
                 {
@@ -297,7 +297,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            foreach (JNSQ gr in _gs)
+            foreach (RowInfo gr in _gs)
             {
                 if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
                 {
@@ -313,7 +313,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            foreach (JNSQ gr in _gs)
+            foreach (RowInfo gr in _gs)
             {
                 if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
                 {
@@ -338,7 +338,7 @@ namespace Janus.Windows.TimeLine
             // skipped; the next level-0 row passes (0 <= 0) and is listed.
             bool visible = true;
             int lastGroupIndex = 0;
-            foreach (JNSQ gr in _gs)
+            foreach (RowInfo gr in _gs)
             {
                 if (gr.Type == RowType.Group)
                 {
@@ -366,7 +366,7 @@ namespace Janus.Windows.TimeLine
                         {
                             if (visible)
                             {
-                                foreach (JNSX childRow in gr.GroupRow.ChildRows)
+                                foreach (RowNode childRow in gr.GroupRow.ChildRows)
                                 {
                                     childRow.JQ.DisplayedIndex = _indexedGroupRows.Count;
                                     _indexedItemRows.Add(childRow.JQ);
@@ -386,7 +386,7 @@ namespace Janus.Windows.TimeLine
             // display all data
             if (_groups.Count == 0)
             {
-                foreach (JNSX childRow in _mainGroupRow.ChildRows)
+                foreach (RowNode childRow in _mainGroupRow.ChildRows)
                 {
                     childRow.JQ.DisplayedIndex = 0;
                     _indexedItemRows.Add(childRow.JQ);
@@ -397,11 +397,11 @@ namespace Janus.Windows.TimeLine
             // the list has shrunk below its index. Both branches need at least one listed row.
             if (_rowHotted == null)
             {
-                _rowHotted = (JNSQ)_indexedGroupRows[0];
+                _rowHotted = (RowInfo)_indexedGroupRows[0];
             }
             else if (_rowHotted.DisplayedIndex > _indexedGroupRows.Count - 1)
             {
-                _rowHotted = (JNSQ)_indexedGroupRows[_indexedGroupRows.Count - 1];
+                _rowHotted = (RowInfo)_indexedGroupRows[_indexedGroupRows.Count - 1];
             }
 
             // Adjust Scroll

@@ -304,12 +304,12 @@ namespace Janus.Windows.TimeLine
 		/// <param name="sr">The records holding the groups.</param>
 		/// <param name="hs">The arraylist that we use to store the timeline rows.</param>
 		/// <param name="pj">Parent timeline row. This is null, for the first timeline row.</param>
-		private void Initialize_Groups(JNSY sr, System.Collections.ArrayList hs, TimeLineGroupRow pj)
+		private void Initialize_Groups(RowNodeCollection sr, System.Collections.ArrayList hs, TimeLineGroupRow pj)
 		{
 			TimeLineGroupRow row = null;
 			// Depth-first: each group is added before its subgroups, so the list follows the tree
 			// order.
-			foreach (JNSX item in sr)
+			foreach (RowNode item in sr)
 			{
 				if (item.a() == RowType.Group)
 				{
@@ -323,7 +323,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Initialize rows
 		/// </summary>
-		private void InitializeTimelineRows(Graphics g, JNSY kc, JNSQ mc)
+		private void InitializeTimelineRows(Graphics g, RowNodeCollection kc, RowInfo mc)
 		{
 			// Only the innermost level lays out records; hr is the group's indent level, or 0 when
 			// there is no group.
@@ -341,11 +341,11 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				JNSQ ass;
+				RowInfo ass;
 
-				foreach (JNSX schim in kc)
+				foreach (RowNode schim in kc)
 				{
-					ass = new JNSQ(RowType.Group, schim, mc);
+					ass = new RowInfo(RowType.Group, schim, mc);
 					ass.c(kc.a().ail);
 
 					// The group row is added before its children's rows, so rows appear in tree
@@ -632,7 +632,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Lays the given records out into timeline rows.
 		/// </summary>
-		private void Record_Collect(JNSY Rs, Graphics panel, JNSQ dt, int hr)
+		private void Record_Collect(RowNodeCollection Rs, Graphics panel, RowInfo dt, int hr)
 		{
 			// s() runs once, on the first collection after aak is set.
 			if (aak)
@@ -652,7 +652,7 @@ namespace Janus.Windows.TimeLine
 			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.c();
 			bool cancelPresort = ShowLastGroupAsRowHeader && yz.Count > 0;
 			int numRowsBeforeUpdate = abs.Count;
-			foreach (JNSX tmpi in Rs)
+			foreach (RowNode tmpi in Rs)
 			{
 				TimeLineItem record2 = tmpi.a();
 				record2.a(hr);
@@ -703,7 +703,7 @@ namespace Janus.Windows.TimeLine
 					if (doesNotFitAnywhere)
 					{
 						++W;
-						JNSQ jZw = new JNSQ(RowType.Record, hr, dt);
+						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
 							TimeLineGroupRow jCourse = this.a(dt.a().b(), hr, dt.a());
@@ -726,11 +726,11 @@ namespace Janus.Windows.TimeLine
 			}
 			if (cancelPresort)
 			{
-				JNSQ TgroupRow;
+				RowInfo TgroupRow;
 				int width, x, currentRow;
 				Rectangle groupRowHeaderRectangle;
 				int count;
-				JNSQ TgroupRow1;
+				RowInfo TgroupRow1;
 				TgroupRow = abs.a(numRowsBeforeUpdate);
 
 				// Calculate the dimensions of the rectangle to draw around this
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.TimeLine
 				//Reinitialize timeline records
 				if (!ach && aai != null)
 				{
-					JNSQ jNo = new JNSQ(RowType.SourceRow, aai, (JNSQ)null);
+					RowInfo jNo = new RowInfo(RowType.SourceRow, aai, (RowInfo)null);
 					Graphics g = CreateGraphics();
 					InitializeTimelineRows(g, aai.a(), jNo);
 					t();

@@ -539,7 +539,7 @@ namespace Janus.Windows.TimeLine
 					// gives 3 × 19 = 57 pixels down.
 					int offset = (this.aeo.b() - base.n().h()) * (this.RowHeight - 1);
 					// aap is indexed by row, so it needs an entry for every vertical position.
-					this.aeo = (JNSQ)this.aap[base.n().h()];
+					this.aeo = (RowInfo)this.aap[base.n().h()];
 					if (this.adk != null)
 					{
 						// adk moves in both branches. It is hidden only when its new top lies
@@ -592,9 +592,9 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			JNSY items = null;
-			JNSX currentItem = null;
-			JNSX nextItem = null;
+			RowNodeCollection items = null;
+			RowNode currentItem = null;
+			RowNode nextItem = null;
 			if (groupRow != null)
 			{
 				// When that chain ends in null, the node's own children are searched. Otherwise
@@ -617,7 +617,7 @@ namespace Janus.Windows.TimeLine
 
 			if (items != null)
 			{
-				foreach (JNSX item in items)
+				foreach (RowNode item in items)
 				{
 					// With no currentItem, the loop stops after the first match, so the first
 					// qualifying entry in list order wins. With a currentItem, it stops at the
@@ -671,11 +671,11 @@ namespace Janus.Windows.TimeLine
 		/// Walks backward and picks the latest start at or before dateVisibleFirst. Unlike
 		/// FindNextItem, there is no aai fallback, so without a search area all of aaq is searched.
 		/// </summary>
-		private void FindPreviousItem(JNSQ searchArea, System.DateTime dateVisibleFirst, int firstIndex, int lastIndex)
+		private void FindPreviousItem(RowInfo searchArea, System.DateTime dateVisibleFirst, int firstIndex, int lastIndex)
 		{
-			JNSY items = null;
-			JNSX currentItem = null;
-			JNSX nextItem = null;
+			RowNodeCollection items = null;
+			RowNode currentItem = null;
+			RowNode nextItem = null;
 
 			if (searchArea != null && searchArea.a() != null)
 			{
@@ -699,7 +699,7 @@ namespace Janus.Windows.TimeLine
 				for (int i = items.Count - 1; i >= 0; i--)
 				{
 					bool isCurrentItemParent = true;
-					JNSX item = items.c(i);
+					RowNode item = items.c(i);
 
 					if (currentItem == null)
 					{
@@ -764,11 +764,11 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private void FindNextItem(JNSQ searchArea, System.DateTime dateVisibleLast, int firstIndex, int lastIndex)
+		private void FindNextItem(RowInfo searchArea, System.DateTime dateVisibleLast, int firstIndex, int lastIndex)
 		{
-			JNSY items = null;
-			JNSX currentItem = null;
-			JNSX nextItem = null;
+			RowNodeCollection items = null;
+			RowNode currentItem = null;
+			RowNode nextItem = null;
 
 			if (searchArea != null && searchArea.a() != null)
 			{
@@ -790,7 +790,7 @@ namespace Janus.Windows.TimeLine
 
 			if (items != null)
 			{
-				foreach (JNSX item in items)
+				foreach (RowNode item in items)
 				{
 					bool isCurrentItemParent = true;
 
@@ -908,7 +908,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			JNSX itemResult = null;
+			RowNode itemResult = null;
 			itemResult = this.FindItemNode(this.aai.a(), item);
 			if (itemResult != null)
 			{
@@ -920,13 +920,13 @@ namespace Janus.Windows.TimeLine
 		/// Depth-first: a node with children is only searched through and is never matched itself.
 		/// The object casts compare references and bypass any == overload.
 		/// </summary>
-		private JNSX FindItemNode(JNSY itemsFrom, TimeLineItem item)
+		private RowNode FindItemNode(RowNodeCollection itemsFrom, TimeLineItem item)
 		{
-			foreach (JNSX itemCurrent in itemsFrom)
+			foreach (RowNode itemCurrent in itemsFrom)
 			{
 				if (itemCurrent.a() != null)
 				{
-					JNSX itemResult = this.FindItemNode(itemCurrent.a(), item);
+					RowNode itemResult = this.FindItemNode(itemCurrent.a(), item);
 					if (itemResult == null)
 					{
 						continue;
@@ -979,14 +979,14 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private void ScrollIntoView(JNSX itemUtilizer)
+		private void ScrollIntoView(RowNode itemUtilizer)
 		{
 			if (itemUtilizer.a() == null)
 			{
 				return;
 			}
 			bool changeHandled = false;
-			JNSX currentUtilizingItem;
+			RowNode currentUtilizingItem;
 			// Every collapsed ancestor is expanded. t(), H() and Invalidate run once, and only if
 			// something was expanded.
 			for (currentUtilizingItem = itemUtilizer.a(); currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.a())
@@ -1061,9 +1061,9 @@ namespace Janus.Windows.TimeLine
 			}
 
 			// Find the item from where to search.
-			JNSY items = null;
-			JNSX currentItem = null;
-			JNSX nextItem = null;
+			RowNodeCollection items = null;
+			RowNode currentItem = null;
+			RowNode nextItem = null;
 			if (groupRow != null)
 			{
 				if (groupRow.a().a().a().a() == null)
@@ -1086,7 +1086,7 @@ namespace Janus.Windows.TimeLine
 				for (int i = items.Count - 1; i >= 0; i--)
 				{
 					bool isCurrentItemParent = true;
-					JNSX item = items.c(i);
+					RowNode item = items.c(i);
 
 					if (currentItem == null)
 					{
@@ -1288,7 +1288,7 @@ namespace Janus.Windows.TimeLine
 					{
 						bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
 					}
-					this.acp = new JNSU(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+					this.acp = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 				}
 				return this.acp.a(this.a(ThemedArea.Border));
 			}
@@ -1325,7 +1325,7 @@ namespace Janus.Windows.TimeLine
 						{
 							bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
 						}
-						this.acp = new JNSU(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+						this.acp = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 					}
 				}
 				else
@@ -1542,7 +1542,7 @@ namespace Janus.Windows.TimeLine
 		{
 			try
 			{
-				JNSQ areaResult = this.GetAreaAt(x, y);
+				RowInfo areaResult = this.GetAreaAt(x, y);
 				if (areaResult != null && areaResult.a() != RowType.None)
 				{
 					if (areaResult.a() == RowType.Group)
@@ -1572,17 +1572,17 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private JNSQ GetAreaAt(Point pt)
+		private RowInfo GetAreaAt(Point pt)
 		{
 			return this.GetAreaAt(pt.X, pt.Y);
 		}
 
-		private JNSQ GetAreaAt(int x, int y)
+		private RowInfo GetAreaAt(int x, int y)
 		{
-			JNSQ areaResult = null;
+			RowInfo areaResult = null;
 			if (this.aap != null)
 			{
-				foreach (JNSQ area in this.aap)
+				foreach (RowInfo area in this.aap)
 				{
 					// When areas overlap, the first one in aap that contains the point wins. A
 					// null aap or no hit gives null.
@@ -1597,12 +1597,12 @@ namespace Janus.Windows.TimeLine
 			return areaResult;
 		}
 
-		private JNSQ GetAreaByIndex(int searchTag)
+		private RowInfo GetAreaByIndex(int searchTag)
 		{
-			JNSQ areaResult = null;
+			RowInfo areaResult = null;
 			if (this.aap != null)
 			{
-				foreach (JNSQ area in this.aap)
+				foreach (RowInfo area in this.aap)
 				{
 					// Returns the first area whose b() equals searchTag, or null when none does.
 					if (area.b() == searchTag)

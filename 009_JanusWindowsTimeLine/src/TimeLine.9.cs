@@ -51,7 +51,7 @@ namespace Janus.Windows.TimeLine
 
                 if (this.m_rows != null)
                 {
-                    foreach (TimeLineRow row in this.m_rows)
+                    foreach (RowInfo row in this.m_rows)
                     {
                         if (row.Bounds.Contains(x, y))
                         {
@@ -180,10 +180,10 @@ namespace Janus.Windows.TimeLine
 			}
 			// Without groups, the row is looked up at item.Index in m_rows.
 			if (this.Groups.Count == 0)
-				SelectPreviousRow((TimeLineRow)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectPreviousRow((RowInfo)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
-				foreach (TimeLineRow row in this.m_rows)
+				foreach (RowInfo row in this.m_rows)
 				{
 					// Walks from the group row one level above the item, so the move stays inside
 					// that group.
@@ -238,10 +238,10 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 			if (this.Groups.Count == 0)
-				SelectNextRow((TimeLineRow)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectNextRow((RowInfo)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
-				foreach (TimeLineRow row in this.m_rows)
+				foreach (RowInfo row in this.m_rows)
 				{
 					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
 						this.SelectNextRow(row, item.StartTime, item.Level, item.Index);
@@ -259,12 +259,12 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectNextRow((TimeLineRow)m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectNextRow((RowInfo)m_rows[item.Index], item.StartTime, item.Level, item.Index);
 				// Reads back m_currentItem after SelectNextRow, so the result is whatever that
 				// call leaves there.
 				return this.m_currentItem;
 			}
-			foreach (TimeLineRow row in this.m_rows)
+			foreach (RowInfo row in this.m_rows)
 			{
 				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
 				{
@@ -282,10 +282,10 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectPreviousRow((TimeLineRow)m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectPreviousRow((RowInfo)m_rows[item.Index], item.StartTime, item.Level, item.Index);
 				return this.m_currentItem;
 			}
-			foreach (TimeLineRow row in this.m_rows)
+			foreach (RowInfo row in this.m_rows)
 			{
 				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
 				{
@@ -358,7 +358,7 @@ namespace Janus.Windows.TimeLine
 
 		#endregion
 		#region M & P
-		private TimeLineRow HotRow
+		private RowInfo HotRow
 		{ 
 			get { return m_hotRow; } 
 			set 
@@ -782,7 +782,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Taken before the move so that the group holding the item before the drop gets its
 			// rows refreshed.
-			TimeLineRow dropRow = GetRowOfItem(m_dragMasterItem.Item);
+			RowInfo dropRow = GetRowOfItem(m_dragMasterItem.Item);
 			if (m_dragType == ItemDragType.Move)
 			{
 				// The target group is read at the master clone's dragged Y, so every dragged item
@@ -902,7 +902,7 @@ namespace Janus.Windows.TimeLine
 				double cumulativeWidth = Duration(MinDate, date);
 				cumulativeWidth -= m_dragMasterItem.DragPosition;
 				int level = -1;
-				TimeLineRow row = GetRowAt(pt);
+				RowInfo row = GetRowAt(pt);
 				bool canChangeGroup = CheckCanDoDataEntry(dGroupRow);
 				if (canChangeGroup && row != null && row.RowType == RowType.Record)
 				{
@@ -1144,7 +1144,7 @@ namespace Janus.Windows.TimeLine
 			
 			if (overitem == null)
 			{
-				TimeLineRow hotRow = GetRowAt(e.X,e.Y);
+				RowInfo hotRow = GetRowAt(e.X,e.Y);
 				if (hotRow != null && (hotRow.RowType == RowType.Group || hotRow.GroupRow != null))
 				{
 					if (hotRow.ExpandFishbowl.Contains(e.X,e.Y))

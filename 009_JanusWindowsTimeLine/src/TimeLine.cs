@@ -20,10 +20,10 @@ namespace Janus.Windows.TimeLine
     [LicenseProvider(typeof(TimeLineLicenseProvider))]
     public partial class TimeLine :
         ScrollableBase,
-        JanusTimeLineAdapter,
-        JanusTimeLineDropDownAdapter,
-        IJanusCalendarOwner,
-        JanusTimeLineEditorAdapter,
+        JNSAA,
+        JNSAK,
+        JNSAC,
+        JNSAL,
         ISupportInitialize,
         IJanusXmlLayoutsSupport,
         IJanusControl,
@@ -36,7 +36,7 @@ namespace Janus.Windows.TimeLine
         private System.Windows.Forms.Timer timer;
         private IContainer components;
         private Calendar dropDownCalendar;
-        private TimeLineLicenseProvider.at license;
+        private TimeLineLicenseProvider.TimeLineLicense license;
         private bool useDefaultMenu;
         private ContextMenu defaultContextMenu;
         private bool allowEdit;
@@ -70,7 +70,7 @@ namespace Janus.Windows.TimeLine
         private bool suspendListChanged;
         private IBindingList bindingList;
         internal GroupBuilder groupBuilder;
-        private TimeLineRow rootRow;
+        private RowInfo rootRow;
         internal bool rowsInvalid;
         private string itemToolTipMember;
         private string itemToolTipFormat;
@@ -129,7 +129,7 @@ namespace Janus.Windows.TimeLine
         private int dragStartX;
         private int dragStartY;
         internal ItemDragHelper dragHelper;
-        private TimeLineRow dragTargetRow;
+        private RowInfo dragTargetRow;
         private HoverTracker hoverTracker;
         private ToolTip toolTip;
         private TimeLineItem hoverItem;
@@ -150,7 +150,7 @@ namespace Janus.Windows.TimeLine
         private TimeLineItem editingItem;
         private ItemTextEditor itemEditor;
         private Point mouseDownLocation;
-        private TimeLineRow focusedRow;
+        private RowInfo focusedRow;
         private TimeLineItem focusedItem;
         private bool selectingRange;
         private DateRange selectedRange;
@@ -182,7 +182,7 @@ namespace Janus.Windows.TimeLine
         private int borderWidth;
         private Appearance appearance;
         private ItemsLineStyle itemsLineStyle;
-        private TimeLineRow hotRow;
+        private RowInfo hotRow;
         private Rectangle itemsArea;
         private TimeLineFormatConditionCollection formatConditions;
         private Image expandedGroupImage;
@@ -237,9 +237,9 @@ namespace Janus.Windows.TimeLine
         /// license is assigned only in ValidateLicense, so this must not run before validation has
         /// stored a result.
         /// </summary>
-        internal TimeLineLicenseProvider.au GetLicenseInfo()
+        internal TimeLineLicenseProvider.LicenseParser GetLicenseInfo()
         {
-            return this.license.a();
+            return this.license.Provider;
         }
 
         /// <summary>
@@ -268,7 +268,7 @@ namespace Janus.Windows.TimeLine
                         // finally block must unlock with the same key before it restores the
                         // previous context.
                         LicenseManager.LockContext(ya);
-                        license = (TimeLineLicenseProvider.at)LicenseManager.Validate(typeof(TimeLine), this);
+                        license = (TimeLineLicenseProvider.TimeLineLicense)LicenseManager.Validate(typeof(TimeLine), this);
                     }
                     finally
                     {
@@ -279,7 +279,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                license = (TimeLineLicenseProvider.at)LicenseManager.Validate(typeof(TimeLine), this);
+                license = (TimeLineLicenseProvider.TimeLineLicense)LicenseManager.Validate(typeof(TimeLine), this);
             }
         }
 
@@ -860,7 +860,7 @@ namespace Janus.Windows.TimeLine
 
         #region IJanusTimeLine interface
 
-        TimeLine JanusTimeLineDropDownAdapter.TimeLine
+        TimeLine JNSAK.TimeLine
         {
             get
             {
@@ -868,7 +868,7 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        void JanusTimeLineDropDownAdapter.InvalidateWorkingTime()
+        void JNSAK.InvalidateWorkingTime()
         {
             base.Invalidate();
         }
@@ -901,7 +901,7 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        TimeLine JanusTimeLineEditorAdapter.TimeLine
+        TimeLine JNSAL.TimeLine
         {
             get
             {
@@ -914,7 +914,7 @@ namespace Janus.Windows.TimeLine
             return new TimeLineCalendar(this);
         }
 
-        TimeLine JanusTimeLineAdapter.TimeLine
+        TimeLine JNSAA.TimeLine
         {
             get
             {
@@ -922,9 +922,9 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        #region IJanusCalendarOwner interface
+        #region JNSAC interface
 
-        void IJanusCalendarOwner.OnDropListHide(bool cancel)
+        void JNSAC.OnDropListHide(bool cancel)
         {
             this.a(cancel);
         }
@@ -995,7 +995,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="keys"></param>
         private void ProcessItemsKey(Keys keys)
         {
-            TimeLineRow trTarget = null;
+            RowInfo trTarget = null;
 
             // With an item focused but no row, the row is looked up from the top-left corner of
             // the item's bounds. If none is found, no key is handled.
@@ -1178,17 +1178,17 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Gets the next visible group (if any) or null.
         /// </summary>
-        private TimeLineRow GetNextGroup()
+        private RowInfo GetNextGroup()
         {
             // Scans forward from the position after the focused row. Returns null when nothing is
             // focused or no later group row exists.
-            TimeLineRow trGroup = null;
+            RowInfo trGroup = null;
 
             if (this.focusedRow != null)
             {
                 for (int i = focusedRow.b() + 1; i < this.visibleRows.Count; i++)
                 {
-                    trGroup = (TimeLineRow)this.visibleRows[i];
+                    trGroup = (RowInfo)this.visibleRows[i];
                     if (trGroup.RowType == RowType.Group)
                         return trGroup;
                 }
@@ -1199,17 +1199,17 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Gets the previous visible group or null.
         /// </summary>
-        private TimeLineRow GetPreviousGroup()
+        private RowInfo GetPreviousGroup()
         {
             // Scans backward from the position before the focused row. Returns null at the top or
             // when nothing is focused.
-            TimeLineRow trGroup = null;
+            RowInfo trGroup = null;
 
             if (this.focusedRow != null)
             {
                 for (int i = focusedRow.b() - 1; i >= 0; i--)
                 {
-                    trGroup = (TimeLineRow)this.visibleRows[i];
+                    trGroup = (RowInfo)this.visibleRows[i];
                     if (trGroup.RowType == RowType.Group)
                         return trGroup;
                 }

@@ -21,7 +21,7 @@ namespace Janus.Windows.TimeLine
         private System.Drawing.Font pageFooterFont;
         private System.Drawing.Rectangle pageBounds = System.Drawing.Rectangle.Empty;
         private int totalPages = 0;
-        private Janus.Windows.TimeLine.Internal.JNSR rows = null;
+        private Janus.Windows.TimeLine.Internal.RowInfoCollection rows = null;
         private int rowHeight = 0;
         private System.Collections.ArrayList printedRows = null;
         private System.Collections.ArrayList printedItems = null;
@@ -763,10 +763,10 @@ namespace Janus.Windows.TimeLine
 
         internal void BuildRows(System.Drawing.Graphics g)
         {
-            rows = new Janus.Windows.TimeLine.Internal.JNSR();
+            rows = new Janus.Windows.TimeLine.Internal.RowInfoCollection();
             if (timeLine.aai != null)
             {
-                Janus.Windows.TimeLine.Internal.JNSQ root = new Janus.Windows.TimeLine.Internal.JNSQ(RowType.SourceRow, timeLine.aai, (Janus.Windows.TimeLine.Internal.JNSQ)null);
+                Janus.Windows.TimeLine.Internal.RowInfo root = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.SourceRow, timeLine.aai, (Janus.Windows.TimeLine.Internal.RowInfo)null);
                 AddGroupRows(g, timeLine.aai.a(), root);
                 BuildPrintedRows();
             }
@@ -789,7 +789,7 @@ namespace Janus.Windows.TimeLine
             // it.
             bool expanded = true;
             int lastLevel = 0;
-            foreach (Janus.Windows.TimeLine.Internal.JNSQ row in rows)
+            foreach (Janus.Windows.TimeLine.Internal.RowInfo row in rows)
             {
                 if (row.a() == RowType.Group)
                 {
@@ -814,7 +814,7 @@ namespace Janus.Windows.TimeLine
                         // row count.
                         if (row.a().a().a() == null && (expanded || printCollapsedRows))
                         {
-                            foreach (Janus.Windows.TimeLine.Internal.JNSX item in row.a().a())
+                            foreach (Janus.Windows.TimeLine.Internal.RowNode item in row.a().a())
                             {
                                 item.a().b(printedRows.Count);
                                 printedItems.Add(item.a().are());
@@ -834,7 +834,7 @@ namespace Janus.Windows.TimeLine
             // Without groups, every item sits on row 0 and the root's items are listed directly.
             if (TimeLine.Groups.Count == 0)
             {
-                foreach (Janus.Windows.TimeLine.Internal.JNSX item in timeLine.aai.a())
+                foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.aai.a())
                 {
                     item.a().b(0);
                     printedItems.Add(item.a().are());
@@ -846,7 +846,7 @@ namespace Janus.Windows.TimeLine
         /// Recursively adds a group row for each node. At the leaf level it delegates to
         /// AddItemRows to stack items into record rows.
         /// </summary>
-        private void AddGroupRows(System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.JNSY nodes, Janus.Windows.TimeLine.Internal.JNSQ parent)
+        private void AddGroupRows(System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.RowNodeCollection nodes, Janus.Windows.TimeLine.Internal.RowInfo parent)
         {
             if (nodes.a() == null)
             {
@@ -858,10 +858,10 @@ namespace Janus.Windows.TimeLine
                 AddItemRows(nodes, g, parent, 0);
                 return;
             }
-            foreach (Janus.Windows.TimeLine.Internal.JNSX node in nodes)
+            foreach (Janus.Windows.TimeLine.Internal.RowNode node in nodes)
             {
-                Janus.Windows.TimeLine.Internal.JNSQ groupRow;
-                groupRow = new Janus.Windows.TimeLine.Internal.JNSQ(RowType.Group, node, parent);
+                Janus.Windows.TimeLine.Internal.RowInfo groupRow;
+                groupRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Group, node, parent);
                 groupRow.c(nodes.a().ail);
                 rows.a(groupRow);
                 if (node.a() != null)
@@ -987,7 +987,7 @@ namespace Janus.Windows.TimeLine
         /// item's start, otherwise a new record row is opened. The end of each lane includes the
         /// label width.
         /// </summary>
-        private void AddItemRows(Janus.Windows.TimeLine.Internal.JNSY nodes, System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.JNSQ parent, int level)
+        private void AddItemRows(Janus.Windows.TimeLine.Internal.RowNodeCollection nodes, System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.RowInfo parent, int level)
         {
             int rowCount = 0;
             Janus.Windows.TimeLine.Internal.JNST lanes = new JNST();
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.TimeLine
             double position;
             double duration;
             string label = global::b.a("");
-            JNSQ newRow;
+            RowInfo newRow;
             TimeLineFormatStyle style = new TimeLineFormatStyle(timeLine.ItemsFormatStyle);
             // A collapsed header group packs all its items into one lane, unless collapsed rows
             // are printed in full.
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.TimeLine
                 singleRow = false;
             }
             int firstRowIndex = rows.Count;
-            foreach (Janus.Windows.TimeLine.Internal.JNSX node in nodes)
+            foreach (Janus.Windows.TimeLine.Internal.RowNode node in nodes)
             {
                 item = node.a();
                 item.a(level);
@@ -1062,7 +1062,7 @@ namespace Janus.Windows.TimeLine
                     if (needsNewRow)
                     {
                         rowCount++;
-                        newRow = new Janus.Windows.TimeLine.Internal.JNSQ(RowType.Record, level, parent);
+                        newRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Record, level, parent);
                         if (hasRowHeaders && parent != null)
                         {
                             TimeLineGroupRow groupRow = timeLine.a(parent.a().b(), level, parent.a());
@@ -1083,7 +1083,7 @@ namespace Janus.Windows.TimeLine
                     }
                 }
             }
-            JNSQ headerRow;
+            RowInfo headerRow;
             if (hasRowHeaders)
             {
                 headerRow = rows.a(firstRowIndex);
@@ -1095,7 +1095,7 @@ namespace Janus.Windows.TimeLine
                 headerRow.b(headerBounds);
                 for (int index = firstRowIndex + 1; index < rows.Count; index++)
                 {
-                    Janus.Windows.TimeLine.Internal.JNSQ row;
+                    Janus.Windows.TimeLine.Internal.RowInfo row;
                     row = rows.a(index);
                     // Only the first row carries the header bounds. The others are emptied so the
                     // header is painted once.
@@ -1242,7 +1242,7 @@ namespace Janus.Windows.TimeLine
                     // Magenta serves as the transparency key for both bitmaps.
                     firstBitmap.MakeTransparent(Color.Magenta);
                     secondBitmap.MakeTransparent(Color.Magenta);
-                    timeLine.acp = new JNSU(firstBitmap, secondBitmap, SystemColors.ControlText);
+                    timeLine.acp = new HeaderPainter(firstBitmap, secondBitmap, SystemColors.ControlText);
                 }
                 if (grayShading)
                 {
@@ -1273,7 +1273,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    ((ScrollableBase)timeLine).a(e.Graphics, bounds, (JNSU)null, BorderStyle.Flat);
+                    ((ScrollableBase)timeLine).a(e.Graphics, bounds, (HeaderPainter)null, BorderStyle.Flat);
                 }
                 // Headers and footers draw after the clip is restored. They sit outside
                 // MarginBounds, above the top edge and below the bottom edge, so the chart clip
@@ -1542,7 +1542,7 @@ namespace Janus.Windows.TimeLine
             }
             int top = ((ScrollableBase)timeLine).h() + area.Top + 1;
             int rowsTop = top;
-            JNSQ previousRow = null;
+            RowInfo previousRow = null;
             TimeLineFormatStyle groupStyle = new TimeLineFormatStyle(PredefinedStyle.GroupRow);
             groupStyle = groupStyle.b(timeLine.GroupRowsFormatStyle);
             TimeLineFormatStyle headerStyle = new TimeLineFormatStyle(PredefinedStyle.RowHeader);
@@ -1562,7 +1562,7 @@ namespace Janus.Windows.TimeLine
             {
                 for (int index = 0; index < printedRows.Count; index++)
                 {
-                    Janus.Windows.TimeLine.Internal.JNSQ row = (Janus.Windows.TimeLine.Internal.JNSQ)printedRows[index];
+                    Janus.Windows.TimeLine.Internal.RowInfo row = (Janus.Windows.TimeLine.Internal.RowInfo)printedRows[index];
                     // A row that would overflow the bottom ends this page. currentRow records
                     // where the next page resumes.
                     if (top + rowHeight > bounds.Bottom)
@@ -1649,7 +1649,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         /// <param name="g">Graphics object.</param>
         /// <param name="area">Page to draw in.</param>
-        private void PaintGroupRow(System.Drawing.Graphics g, System.Drawing.Rectangle area, int top, Janus.Windows.TimeLine.Internal.JNSQ row, System.Drawing.StringFormat stringFormat, Janus.Windows.TimeLine.Internal.JNSQ previousRow, TimeLineGroup group, TimeLineFormatStyle groupStyle, System.Drawing.Rectangle bounds)
+        private void PaintGroupRow(System.Drawing.Graphics g, System.Drawing.Rectangle area, int top, Janus.Windows.TimeLine.Internal.RowInfo row, System.Drawing.StringFormat stringFormat, Janus.Windows.TimeLine.Internal.RowInfo previousRow, TimeLineGroup group, TimeLineFormatStyle groupStyle, System.Drawing.Rectangle bounds)
         {
             object value = row.a().b();
             int level = group.Index;
@@ -1773,7 +1773,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         /// <param name="g">Graphics object.</param>
         /// <param name="groupRow">The group row shown in the header.</param>
-        private void PaintRowHeader(System.Drawing.Graphics g, int top, int rowsTop, Janus.Windows.TimeLine.Internal.JNSQ row, TimeLineGroupRow groupRow, Janus.Windows.TimeLine.Internal.JNSQ previousRow, System.Drawing.StringFormat stringFormat, TimeLineFormatStyle headerStyle, System.Drawing.Rectangle bounds)
+        private void PaintRowHeader(System.Drawing.Graphics g, int top, int rowsTop, Janus.Windows.TimeLine.Internal.RowInfo row, TimeLineGroupRow groupRow, Janus.Windows.TimeLine.Internal.RowInfo previousRow, System.Drawing.StringFormat stringFormat, TimeLineFormatStyle headerStyle, System.Drawing.Rectangle bounds)
         {
             int level = groupRow.Group.Index;
             TimeLineGroup group = groupRow.Group;

@@ -2,7 +2,6 @@ using System.ComponentModel;
 using System.Drawing.Design;
 using Janus.Windows.Common.Layouts;
 using Janus.Windows.Common;
-using Janus.Common.Design;
 
 namespace Janus.Windows.TimeLine
 {

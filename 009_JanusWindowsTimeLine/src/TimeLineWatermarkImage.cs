@@ -424,7 +424,7 @@ namespace Janus.Windows.TimeLine
 				if (topicBreak.ThemedAreas != ThemedAreas.None 
 					&& JNSV.a(topicBreak.VisualStyle == VisualStyle.Office2003))
 				{
-					JNSU uiHelpers = new JNSU(null, null, SystemColors.ControlText);
+					HeaderPainter uiHelpers = new HeaderPainter(null, null, SystemColors.ControlText);
 					washColor = uiHelpers.kw;
 					uiHelpers.apt();
 					uiHelpers = null;

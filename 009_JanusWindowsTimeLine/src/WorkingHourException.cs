@@ -144,6 +144,18 @@ namespace Janus.Windows.TimeLine
 			get { return false; }
 		}
 
+		void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
+		{
+			// Reads back what Serialize writes; a range end that was not written stays MinValue.
+			this.keyValue = (string) JanusLayoutReader.GetPropertyValue(info, "Key", typeof(string), string.Empty);
+			this.dateRangeValue = new DateRange(
+				(DateTime) JanusLayoutReader.GetPropertyValue(info, "DateRangeStart", typeof(DateTime), DateTime.MinValue),
+				(DateTime) JanusLayoutReader.GetPropertyValue(info, "DateRangeEnd", typeof(DateTime), DateTime.MinValue));
+			info.DeserializeObject("HourRange", this.hourRangeValue);
+			string tagType = (string) JanusLayoutReader.GetPropertyValue(info, "TagSerializableType", typeof(string), null);
+			this.valueValue = JanusLayoutReader.GetPropertyValue(info, "Tag", tagType == null ? typeof(string) : Type.GetType(tagType), null);
+		}
+
 		void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
 		{
 			if (Key != String.Empty)

@@ -10,7 +10,7 @@ namespace Janus.Windows.TimeLine.Internal
         /// <summary>
         /// Set only by the node-based constructor; while null, Visible reports true.
         /// </summary>
-        private JNSX node;
+        private RowNode node;
         /// <summary>
         /// Null for a row with no parent.
         /// </summary>
@@ -55,7 +55,7 @@ public RowInfo(RowType type, int groupIndex, RowInfo parentRow)
     /// <param name="type">Row type of this row</param>
     /// <param name="node">Node recordset </param>
     /// <param name="parentRow">parent row</param>
-public RowInfo(RowType type, JNSX node, RowInfo parentRow)
+public RowInfo(RowType type, RowNode node, RowInfo parentRow)
         {
             // Row built from a node; its visibility follows the node's Visible flag.
             rowType = type;
@@ -82,7 +82,7 @@ public RowInfo(RowType type, JNSX node, RowInfo parentRow)
     /// <summary>
     /// Node recordset
     /// </summary>
-        public JNSX Node
+        public RowNode Node
         {
             get
             {

@@ -5,7 +5,6 @@ namespace Janus.Windows.TimeLine.Internal
     /// <summary>
     /// Holds RowInfo collection
     /// </summary>
-    [System.Reflection.DefaultMemberAttribute("Item")]
     internal class RowInfoCollection:System.Collections.CollectionBase
     {
     /// <summary>

@@ -6,7 +6,6 @@ namespace Janus.Windows.TimeLine.Internal
     /// <summary>
     /// Holds SortEntry collection
     /// </summary>
-    [System.Reflection.DefaultMemberAttribute("Item")]
     internal class SortEntryCollection : System.Collections.CollectionBase
     {
     /// <summary>

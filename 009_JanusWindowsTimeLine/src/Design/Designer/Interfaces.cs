@@ -8,7 +8,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
 	/// Contract for a designer page editing a selected object. CommitChanges returns false when the
 	/// edits cannot be applied.
 	/// </summary>
-	internal interface JNSA
+	internal interface ICollectionPage
 	{
 		object SelectedObject { get; set; }
 
@@ -30,7 +30,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
 		void Unload();
 	}
 
-	internal interface JNSB
+	internal interface IPage
 	{
 		TimeLine TimeLine { get; set; }
 
