@@ -9,9 +9,9 @@ Partial Class FieldValueSearchControl
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents cmdRemove As TalneVio.SRCustomControls.SRButton
+    Friend WithEvents cmdRemove As SRCustomControls.SRButton
     Friend WithEvents cmdFieldList As Janus.Windows.EditControls.UIButton
-    Public WithEvents lblFieldName As TalneVio.SRCustomControls.SRLabel
+    Public WithEvents lblFieldName As SRCustomControls.SRLabel
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -22,8 +22,8 @@ Partial Class FieldValueSearchControl
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.cmdFieldList = New Janus.Windows.EditControls.UIButton
-        Me.cmdRemove = New TalneVio.SRCustomControls.SRButton
-        Me.lblFieldName = New TalneVio.SRCustomControls.SRLabel
+        Me.cmdRemove = New SRCustomControls.SRButton
+        Me.lblFieldName = New SRCustomControls.SRLabel
         CType(Me.cmProvider, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '

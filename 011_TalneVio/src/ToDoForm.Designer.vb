@@ -1,5 +1,5 @@
 Partial Class ToDoForm
-    Inherits TalneVio.SRCustomControls.SRForm
+    Inherits SRCustomControls.SRForm
 
 #Region " Windows Form Designer generated code "
     'Form overrides dispose to clean up the component list.
@@ -32,13 +32,13 @@ Partial Class ToDoForm
     Friend WithEvents RightRebar1 As Janus.Windows.UI.CommandBars.UIRebar
     Friend WithEvents lvwRelatedProperties As System.Windows.Forms.ListBox
     Friend WithEvents lvwRelatedContacts As System.Windows.Forms.ListBox
-    Friend WithEvents cmdRelatedProperties As TalneVio.SRCustomControls.SRButton
-    Friend WithEvents cmdRelatedContacts As TalneVio.SRCustomControls.SRButton
-    Friend WithEvents cboCategories As TalneVio.SRCustomControls.SRUIComboBox
-    Friend WithEvents cboOwners As TalneVio.SRCustomControls.SRUIComboBox
-    Friend WithEvents cboPriorities As TalneVio.SRCustomControls.SRUIComboBox
-    Friend WithEvents txtSubject As TalneVio.SRCustomControls.SRTextBox
-    Friend WithEvents txtNotes As TalneVio.SRCustomControls.SRTextBox
+    Friend WithEvents cmdRelatedProperties As SRCustomControls.SRButton
+    Friend WithEvents cmdRelatedContacts As SRCustomControls.SRButton
+    Friend WithEvents cboCategories As SRCustomControls.SRUIComboBox
+    Friend WithEvents cboOwners As SRCustomControls.SRUIComboBox
+    Friend WithEvents cboPriorities As SRCustomControls.SRUIComboBox
+    Friend WithEvents txtSubject As SRCustomControls.SRTextBox
+    Friend WithEvents txtNotes As SRCustomControls.SRTextBox
     Friend WithEvents SqlConnection1 As System.Data.SqlClient.SqlConnection
     Friend WithEvents SqlDataAdapter1 As System.Data.SqlClient.SqlDataAdapter
     Friend WithEvents SqlDeleteCommand1 As System.Data.SqlClient.SqlCommand
@@ -52,18 +52,18 @@ Partial Class ToDoForm
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents jsccCompletedDate As Janus.Windows.CalendarCombo.CalendarCombo
     Friend WithEvents BasePanel As Janus.Windows.EditControls.UIGroupBox
-    Friend WithEvents lblRecurrenceInfo As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents lblSubject As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents lblDueDate As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents lblPriority As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents lblOwner As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents chkCompleted As TalneVio.SRCustomControls.SRCheckBox
-    Friend WithEvents chkPrivate As TalneVio.SRCustomControls.SRCheckBox
-    Friend WithEvents lblCategory As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents chkPopupReminder As TalneVio.SRCustomControls.SRCheckBox
-    Friend WithEvents chkEmailReminder As TalneVio.SRCustomControls.SRCheckBox
-    Friend WithEvents lblRelatedItems As TalneVio.SRCustomControls.SRLabelTitle
-    Friend WithEvents lblNotes As TalneVio.SRCustomControls.SRLabelTitle
+    Friend WithEvents lblRecurrenceInfo As SRCustomControls.SRLabel
+    Friend WithEvents lblSubject As SRCustomControls.SRLabel
+    Friend WithEvents lblDueDate As SRCustomControls.SRLabel
+    Friend WithEvents lblPriority As SRCustomControls.SRLabel
+    Friend WithEvents lblOwner As SRCustomControls.SRLabel
+    Friend WithEvents chkCompleted As SRCustomControls.SRCheckBox
+    Friend WithEvents chkPrivate As SRCustomControls.SRCheckBox
+    Friend WithEvents lblCategory As SRCustomControls.SRLabel
+    Friend WithEvents chkPopupReminder As SRCustomControls.SRCheckBox
+    Friend WithEvents chkEmailReminder As SRCustomControls.SRCheckBox
+    Friend WithEvents lblRelatedItems As SRCustomControls.SRLabelTitle
+    Friend WithEvents lblNotes As SRCustomControls.SRLabelTitle
     Friend WithEvents cmdUsers As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents Separator1 As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents cmdUsers1 As Janus.Windows.UI.CommandBars.UICommand
@@ -91,14 +91,14 @@ Partial Class ToDoForm
         Me.TopRebar1 = New Janus.Windows.UI.CommandBars.UIRebar
         Me.lvwRelatedProperties = New System.Windows.Forms.ListBox
         Me.lvwRelatedContacts = New System.Windows.Forms.ListBox
-        Me.cmdRelatedProperties = New TalneVio.SRCustomControls.SRButton
-        Me.cmdRelatedContacts = New TalneVio.SRCustomControls.SRButton
+        Me.cmdRelatedProperties = New SRCustomControls.SRButton
+        Me.cmdRelatedContacts = New SRCustomControls.SRButton
         Me.jsccDueDate = New Janus.Windows.CalendarCombo.CalendarCombo
-        Me.cboCategories = New TalneVio.SRCustomControls.SRUIComboBox
-        Me.cboOwners = New TalneVio.SRCustomControls.SRUIComboBox
-        Me.cboPriorities = New TalneVio.SRCustomControls.SRUIComboBox
-        Me.txtSubject = New TalneVio.SRCustomControls.SRTextBox
-        Me.txtNotes = New TalneVio.SRCustomControls.SRTextBox
+        Me.cboCategories = New SRCustomControls.SRUIComboBox
+        Me.cboOwners = New SRCustomControls.SRUIComboBox
+        Me.cboPriorities = New SRCustomControls.SRUIComboBox
+        Me.txtSubject = New SRCustomControls.SRTextBox
+        Me.txtNotes = New SRCustomControls.SRTextBox
         Me.SqlConnection1 = New System.Data.SqlClient.SqlConnection
         Me.SqlDataAdapter1 = New System.Data.SqlClient.SqlDataAdapter
         Me.SqlDeleteCommand1 = New System.Data.SqlClient.SqlCommand
@@ -111,18 +111,18 @@ Partial Class ToDoForm
         Me.Label2 = New System.Windows.Forms.Label
         Me.jsccCompletedDate = New Janus.Windows.CalendarCombo.CalendarCombo
         Me.BasePanel = New Janus.Windows.EditControls.UIGroupBox
-        Me.lblNotes = New TalneVio.SRCustomControls.SRLabelTitle
-        Me.lblRelatedItems = New TalneVio.SRCustomControls.SRLabelTitle
-        Me.chkPopupReminder = New TalneVio.SRCustomControls.SRCheckBox
-        Me.chkEmailReminder = New TalneVio.SRCustomControls.SRCheckBox
-        Me.lblDueDate = New TalneVio.SRCustomControls.SRLabel
-        Me.lblPriority = New TalneVio.SRCustomControls.SRLabel
-        Me.lblOwner = New TalneVio.SRCustomControls.SRLabel
-        Me.chkCompleted = New TalneVio.SRCustomControls.SRCheckBox
-        Me.chkPrivate = New TalneVio.SRCustomControls.SRCheckBox
-        Me.lblCategory = New TalneVio.SRCustomControls.SRLabel
-        Me.lblRecurrenceInfo = New TalneVio.SRCustomControls.SRLabel
-        Me.lblSubject = New TalneVio.SRCustomControls.SRLabel
+        Me.lblNotes = New SRCustomControls.SRLabelTitle
+        Me.lblRelatedItems = New SRCustomControls.SRLabelTitle
+        Me.chkPopupReminder = New SRCustomControls.SRCheckBox
+        Me.chkEmailReminder = New SRCustomControls.SRCheckBox
+        Me.lblDueDate = New SRCustomControls.SRLabel
+        Me.lblPriority = New SRCustomControls.SRLabel
+        Me.lblOwner = New SRCustomControls.SRLabel
+        Me.chkCompleted = New SRCustomControls.SRCheckBox
+        Me.chkPrivate = New SRCustomControls.SRCheckBox
+        Me.lblCategory = New SRCustomControls.SRLabel
+        Me.lblRecurrenceInfo = New SRCustomControls.SRLabel
+        Me.lblSubject = New SRCustomControls.SRLabel
         Me.cmdUsers = New Janus.Windows.UI.CommandBars.UICommand("cmdUsers")
         Me.Separator1 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
         Me.cmdUsers1 = New Janus.Windows.UI.CommandBars.UICommand("cmdUsers")

@@ -1,14 +1,14 @@
 Partial Class frmLeadResponse
     Inherits SRCustomControls.SRForm
 
-    Friend WithEvents lblStatus As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents lblDate As TalneVio.SRCustomControls.SRLabel
-    Friend WithEvents SrLabel1 As TalneVio.SRCustomControls.SRLabel
-    Public WithEvents cmbStatus As TalneVio.SRCustomControls.SRUIComboBox
-    Friend WithEvents cmdExit As TalneVio.SRCustomControls.SRButton
-    Friend WithEvents cmdSave As TalneVio.SRCustomControls.SRButton
+    Friend WithEvents lblStatus As SRCustomControls.SRLabel
+    Friend WithEvents lblDate As SRCustomControls.SRLabel
+    Friend WithEvents SrLabel1 As SRCustomControls.SRLabel
+    Public WithEvents cmbStatus As SRCustomControls.SRUIComboBox
+    Friend WithEvents cmdExit As SRCustomControls.SRButton
+    Friend WithEvents cmdSave As SRCustomControls.SRButton
     Friend WithEvents dtDate As Janus.Windows.CalendarCombo.CalendarCombo
-    Friend WithEvents txtNote As TalneVio.SRCustomControls.SRTextBox
+    Friend WithEvents txtNote As SRCustomControls.SRTextBox
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
@@ -26,14 +26,14 @@ Partial Class frmLeadResponse
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.cmbStatus = New TalneVio.SRCustomControls.SRUIComboBox
-        Me.lblStatus = New TalneVio.SRCustomControls.SRLabel
+        Me.cmbStatus = New SRCustomControls.SRUIComboBox
+        Me.lblStatus = New SRCustomControls.SRLabel
         Me.dtDate = New Janus.Windows.CalendarCombo.CalendarCombo
-        Me.lblDate = New TalneVio.SRCustomControls.SRLabel
-        Me.SrLabel1 = New TalneVio.SRCustomControls.SRLabel
-        Me.txtNote = New TalneVio.SRCustomControls.SRTextBox
-        Me.cmdExit = New TalneVio.SRCustomControls.SRButton
-        Me.cmdSave = New TalneVio.SRCustomControls.SRButton
+        Me.lblDate = New SRCustomControls.SRLabel
+        Me.SrLabel1 = New SRCustomControls.SRLabel
+        Me.txtNote = New SRCustomControls.SRTextBox
+        Me.cmdExit = New SRCustomControls.SRButton
+        Me.cmdSave = New SRCustomControls.SRButton
         Me.SuspendLayout()
         '
         'cmbStatus
