@@ -639,7 +639,7 @@ namespace Janus.Windows.TimeLine
 					// cancelled.
 					if ( !ClientRectangle.Contains( e.X, e.Y ) )
 					{
-						JNSAG.b( this, false );
+						Utilities.SetCapture( this, false );
 
 						this.UnDrop( true );
 						return;
@@ -828,15 +828,15 @@ namespace Janus.Windows.TimeLine
 
 					Pen pen = new Pen(helper.l);
 
-					clientRectangle = JNSAG.a( g, pen, clientRectangle );
+					clientRectangle = Utilities.DrawRectangleBorder( g, pen, clientRectangle );
 
 					pen.Dispose();
 					pen = null;
 				}
 				else
 				{
-					clientRectangle = JNSAG.a(g, helper.a(), clientRectangle );
-					JNSAG.a(g, SystemPens.ControlLightLight, clientRectangle );
+					clientRectangle = Utilities.DrawRectangleBorder(g, helper.a(), clientRectangle );
+					Utilities.DrawRectangleBorder(g, SystemPens.ControlLightLight, clientRectangle );
 				}
 			}
 			else
@@ -844,7 +844,7 @@ namespace Janus.Windows.TimeLine
 				ScrollBarStyle scrollBarStyle = new ScrollBarStyle( (ScrollableBase)null );
 				scrollBarStyle.ControlColor = this.BackColor;
 				
-				JNSAG.a(g, 
+				Utilities.DrawBorder(g, 
 					scrollBarStyle, 
 					clientRectangle, 
 					ActualBorderStyle );
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.TimeLine
 
 							if (indexTodayText.b() || indexTodayText.a())
 							{
-								JNSAG.a(g, System.Drawing.SystemPens.Highlight, rec);
+								Utilities.DrawRectangleBorder(g, System.Drawing.SystemPens.Highlight, rec);
 							}
 						}
 						else
@@ -3140,7 +3140,7 @@ namespace Janus.Windows.TimeLine
 
 			this.dropped = true;
 
-			JNSAG.a( this ); 
+			Utilities.FocusControl( this ); 
 		}
 
 
@@ -3184,7 +3184,7 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 
-			JNSAG.b( this, false );
+			Utilities.SetCapture( this, false );
 
 			this.TerminateDrop(cancel);
 			this.dropped = false;
@@ -3414,7 +3414,7 @@ namespace Janus.Windows.TimeLine
 			if ( this.dropped )
 			{
 				// After a month is chosen from the list, the drop-down is reactivated.
-				JNSAG.b( this, true );
+				Utilities.SetCapture( this, true );
 			}
 		}
 

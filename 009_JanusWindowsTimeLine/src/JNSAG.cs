@@ -514,6 +514,14 @@ namespace Janus.Windows.TimeLine
 
 			return false;
 		}
+
+		/// <summary>
+		/// A null or DBNull value, or an empty string (the group rows show GroupEmptyString for it).
+		/// </summary>
+		public static bool IsNullOrEmpty( object Value )
+		{
+			return IsNull(Value) || (Value is string && ((string) Value).Length == 0);
+		}
 		
 		/// <summary>
 		/// Percent is the weight of Color1 and 1 - Percent the weight of Color2. Example: Red 200

@@ -35,7 +35,7 @@ namespace Janus.Windows.TimeLine
 				base.WndProc (ref msg);
 				if (propagateMessage_ && msg.LParam == IntPtr.Zero && Visible)
 				{
-					JNSAG.b(this, true);
+					Utilities.SetCapture(this, true);
 					propagateMessage_ = false;
 				}
 			}
@@ -119,7 +119,7 @@ namespace Janus.Windows.TimeLine
 
 			Hide();
 			JNSAI.a(Handle, parenthWnd_);
-			JNSAG.b(this, false);
+			Utilities.SetCapture(this, false);
 			parenthWnd_ = IntPtr.Zero;			
 		}
 
@@ -167,7 +167,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (Visible)
 			{
-				JNSAG.b(this, true);
+				Utilities.SetCapture(this, true);
 			}
 
 			if (tmrLeftButtonUp_ != null)

@@ -51,7 +51,7 @@ namespace Janus.Windows.TimeLine
 
 			Location = pt;
 			Visible = true;
-			JNSAG.b(this, true);
+			Utilities.SetCapture(this, true);
 		}
 
 		/// <summary>
@@ -64,7 +64,7 @@ namespace Janus.Windows.TimeLine
 			// tk only when tk is set.
 			JNSAI.a(Handle, parenthWnd_);
 			tj.Enabled = false;
-			JNSAG.b(this, false);
+			Utilities.SetCapture(this, false);
 			tq = false;
 
 			if (tk != null)

@@ -143,7 +143,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// With factor 0.75 the start colour lies three quarters of the way from bright to
 				// light.
-				this.headerBrush = new LinearGradientBrush(r, JNSAG.a(brightColor, lightColor, .75f), JNSAG.a(lightColor, darkColor, .95f), 0.0f);
+				this.headerBrush = new LinearGradientBrush(r, Utilities.BlendColors(brightColor, lightColor, .75f), Utilities.BlendColors(lightColor, darkColor, .95f), 0.0f);
 			}
 
 			return headerBrush;
@@ -231,7 +231,7 @@ namespace Janus.Windows.TimeLine
 			get
 			{
 				if (this.tabColorPen2 == null)
-					this.tabColorPen2 = new Pen(JNSAG.a(lightColor, darkColor, 0.75f));
+					this.tabColorPen2 = new Pen(Utilities.BlendColors(lightColor, darkColor, 0.75f));
 
 				return this.tabColorPen2;
 			}
@@ -244,7 +244,7 @@ namespace Janus.Windows.TimeLine
 			if (style == VisualStyle.Office2003)
 				return new Pen(tabColor0);
 			else
-				return new Pen(JNSAG.a(lightColor, darkColor, 0.75f));
+				return new Pen(Utilities.BlendColors(lightColor, darkColor, 0.75f));
 		}
 		public Pen GrayPen
 		{
@@ -260,7 +260,7 @@ namespace Janus.Windows.TimeLine
 			get
 			{
 				if (this.headerBorderPen == null)
-					this.headerBorderPen = new Pen(JNSAG.a(borderColor, lightColor, 0.35f));
+					this.headerBorderPen = new Pen(Utilities.BlendColors(borderColor, lightColor, 0.35f));
 				return this.headerBorderPen;
 			}
 		}
@@ -269,7 +269,7 @@ namespace Janus.Windows.TimeLine
 			get
 			{
 				if (this.headerBorderPen2 == null)
-					this.headerBorderPen2 = new Pen(JNSAG.a(borderColor, lightColor, 0.1f));
+					this.headerBorderPen2 = new Pen(Utilities.BlendColors(borderColor, lightColor, 0.1f));
 				return this.headerBorderPen2;
 			}
 		}
@@ -382,8 +382,8 @@ namespace Janus.Windows.TimeLine
 				{
 					// The rectangle starts one pixel higher to cover the top line drawn at r.Top.
 					b = new LinearGradientBrush(new Rectangle(r.X, r.Y - 1, r.Width, r.Height + 1),
-						JNSAG.a(brightColor, middleColor, 0.5f),
-						JNSAG.a(Color.Red, middleColor, 0.35f),
+						Utilities.BlendColors(brightColor, middleColor, 0.5f),
+						Utilities.BlendColors(Color.Red, middleColor, 0.35f),
 						90.0f);
 
 					Pen hLine = new Pen(b);

@@ -814,15 +814,15 @@ namespace Janus.Windows.TimeLine
                     case Appearance.Flat:
                     case Appearance.FlatBorderless:
                         // Pressed flat buttons get a one-pen border, with no sunken effect.
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkPen, rectangle);
                         break;
                     case Appearance.PopUp:
                     case Appearance.Light3D:
                         // This overload of DrawBorder reads the shade pens from this instance.
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
                         break;
                 }
             }
@@ -831,30 +831,30 @@ namespace Janus.Windows.TimeLine
                 switch (appearance)
                 {
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
                         break;
                     case Appearance.Light3D:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         break;
                     case Appearance.FlatBorderless:
                         // A borderless flat button shows a border only while hot. Otherwise the
                         // rectangle is filled edge to edge.
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.Flat:
                         // Both branches draw the same flat border, so hot makes no difference for
                         // Flat here.
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         else
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.PopUp:
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         else
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkDarkPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkDarkPen, rectangle);
                         break;
                 }
             }
@@ -944,14 +944,14 @@ namespace Janus.Windows.TimeLine
                     case Appearance.Flat:
                         // Unlike the other overload, FlatBorderless has no case here and gets no
                         // border.
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkPen, rectangle);
                         break;
                     case Appearance.PopUp:
                     case Appearance.Light3D:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
                         break;
                 }
             }
@@ -960,22 +960,22 @@ namespace Janus.Windows.TimeLine
                 switch (appearance)
                 {
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
                         break;
                     case Appearance.Light3D:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         break;
                     case Appearance.Flat:
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         else
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.PopUp:
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         else
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkPen, rectangle);
                         break;
                 }
             }
@@ -1018,14 +1018,14 @@ namespace Janus.Windows.TimeLine
                         // Pressed flat buttons are filled with the darker even blend of back color
                         // and highlight.
                         background = this.HighlightColorSolidBrush2;
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                         break;
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkPen, rectangle);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkPen, rectangle);
                         break;
                     case Appearance.PopUp:
                     case Appearance.Light3D:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
                         break;
                 }
             }
@@ -1034,15 +1034,15 @@ namespace Janus.Windows.TimeLine
                 switch (appearance)
                 {
                     case Appearance.Regular:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.Raised);
                         break;
                     case Appearance.Light3D:
-                        rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                        rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         break;
                     case Appearance.Flat:
                         if (hot)
                         {
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, FlatBorderColorPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, FlatBorderColorPen, rectangle);
                             // Hot flat buttons are filled with the lighter 70/30 blend. A flat
                             // button that is not hot draws neither a border nor a fill.
                             background = this.HighlightColorSolidBrush;
@@ -1050,9 +1050,9 @@ namespace Janus.Windows.TimeLine
                         break;
                     case Appearance.PopUp:
                         if (hot)
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawBorder(g, this, rectangle, Janus.Windows.TimeLine.BorderStyle.RaisedLight3D);
                         else
-                            rectangle = Janus.Windows.TimeLine.ScrollBarPainter.DrawBorder(g, ControlDarkPen, rectangle);
+                            rectangle = Janus.Windows.TimeLine.Utilities.DrawRectangleBorder(g, ControlDarkPen, rectangle);
                         break;
                 }
             }

@@ -188,10 +188,10 @@ namespace Janus.Windows.TimeLine
 			xy.Drop( r,
 				this );
 
-			JNSAG.b( xy,
+			Utilities.SetCapture( xy,
 				activate );
 			// CalendarDropDown is raised only after the calendar has been dropped and passed to
-			// JNSAG.b.
+			// Utilities.SetCapture.
 			OnCalendarDropDown( EventArgs.Empty );
 		} 
 		#endregion
@@ -578,9 +578,9 @@ namespace Janus.Windows.TimeLine
 						if ( r.Group.Index == row.c() )
 						{
 							// A group row qualifies when its Group.Index equals row.c() and
-							// JNSAG.a reports its Value equal to row.a().b(). Every such row is
+							// Utilities.CompareForGrouping reports its Value equal to row.a().b(). Every such row is
 							// passed to a, so several can be added in one call.
-							if ( JNSAG.a( r.Value, row.a().b(), null, true ) == 0 )
+							if ( Utilities.CompareForGrouping( r.Value, row.a().b(), null, true ) == 0 )
 							{
 								r.a( row );
 								this.a( r );
@@ -614,7 +614,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( r.Group.Index == row.c() )
 				{
-					if ( JNSAG.a( r.Value, row.a().b(), null, true ) == 0 )
+					if ( Utilities.CompareForGrouping( r.Value, row.a().b(), null, true ) == 0 )
 					{
 						r.a( row );
 						this.a( r );

@@ -45,7 +45,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (currentItem.Visible)
 				{
-					rMerged = Rectangle.Intersect(viewRectangle, TimeLineUtils.ToRectangle(currentItem.Bounds));
+					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.Bounds));
 					if (!rMerged.IsEmpty)
 					{
 						// The image index restarts at -1 for each item so a previous item's
@@ -126,7 +126,7 @@ namespace Janus.Windows.TimeLine
 			{
 				foreach (TimeLineItem currentItem in acx)
 				{
-					rMerged = Rectangle.Intersect(viewRectangle, TimeLineUtils.ToRectangle(currentItem.Bounds));
+					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.Bounds));
 					if (!rMerged.IsEmpty)
 					{
 						tlfsItem = newFormatStyle;
@@ -230,7 +230,7 @@ namespace Janus.Windows.TimeLine
 			Rectangle viewRectangle)
 		{
 			
-			Rectangle itemLocation = TimeLineUtils.ToRectangle(currentItem.Bounds);
+			Rectangle itemLocation = Utilities.ToRectangle(currentItem.Bounds);
 			Rectangle defaultItemLocation = itemLocation;
 			// An unfocused control highlights selected items only with HighlightInactive. The
 			// focused style adw is used when the control has focus or when HideSelection is Never.
@@ -248,7 +248,7 @@ namespace Janus.Windows.TimeLine
 					tlfsItem = tlfsItem.Merge(adw);
 				}
 			}
-			Rectangle rItemBounds = TimeLineUtils.ToRectangle(currentItem.Bounds);
+			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.Bounds);
 			Brush backgroundColorBrush = tlfsItem.GetBackgroundColorBrush(rItemBounds);
 			Brush foreColorBrush = tlfsItem.GetForeColor(this.ForeColor);
 
@@ -333,12 +333,12 @@ namespace Janus.Windows.TimeLine
 			}
 			else if (ItemsLineStyle == ItemsLineStyle.SmallDots)
 			{
-				itemPen = TimeLineUtils.CreateDottedPen(Color.Empty, tlfsItemBar.BackColor);
+				itemPen = Utilities.CreateDottedPen(Color.Empty, tlfsItemBar.BackColor);
 			}
             
 			if (itemPen != null)
 			{
-				TimeLineUtils.DrawRectangle(g, itemPen, TimeLineUtils.ToRectangle(currentItem.Bounds));
+				Utilities.DrawRectangleBorder(g, itemPen, Utilities.ToRectangle(currentItem.Bounds));
 				itemPen.Dispose();
 				itemPen = null;
 			}
@@ -651,7 +651,7 @@ namespace Janus.Windows.TimeLine
 				return aer;
 			}
 			if (aes == null)
-				aes = TimeLineUtils.CreateButtonImage(backColor, start, end, true);
+				aes = Utilities.CreateExpandButtonImage(backColor, start, end, true);
 			return aes;
 		}
 
@@ -664,7 +664,7 @@ namespace Janus.Windows.TimeLine
 				return aet;
 			}
 			if (aeu == null)
-				aeu = TimeLineUtils.CreateButtonImage(backColor, start, end, false);
+				aeu = Utilities.CreateExpandButtonImage(backColor, start, end, false);
 			return aeu;
 		}
 
@@ -805,11 +805,11 @@ namespace Janus.Windows.TimeLine
 					Image image = null;
 					if (expanded == true)
 					{
-						image = TimeLineUtils.GetImage("TimeLine.TimeLine.ExpandedSys.gif");
+						image = Utilities.LoadBitmap("TimeLine.TimeLine.ExpandedSys.gif");
 					}
 					else
 					{
-						image = TimeLineUtils.GetImage("TimeLine.TimeLine.NotExpandedSys.gif");
+						image = Utilities.LoadBitmap("TimeLine.TimeLine.NotExpandedSys.gif");
 					}
 					if (image != null)
 					{
@@ -862,7 +862,7 @@ namespace Janus.Windows.TimeLine
 			// same parent counts. Otherwise the first match is returned.
 			foreach (TimeLineGroupRow currentGroupRow in aao)
 			{
-				if (currentGroupRow.Group.Level == index && TimeLineUtils.Compare(currentGroupRow.Value, value, null, true) == 0)
+				if (currentGroupRow.Group.Level == index && Utilities.CompareForGrouping(currentGroupRow.Value, value, null, true) == 0)
 				{
 					if (parentRowInfo != null)
 					{

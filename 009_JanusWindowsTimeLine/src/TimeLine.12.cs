@@ -445,7 +445,7 @@ namespace Janus.Windows.TimeLine
 				if (showWeeks)
 				{
 					System.Globalization.DateTimeFormatInfo currentInfo = System.Globalization.DateTimeFormatInfo.CurrentInfo;
-					System.DayOfWeek dayOfWeek = JNSAG.a(this.FirstDayOfWeek);
+					System.DayOfWeek dayOfWeek = Utilities.ConvertToSystemDayOfWeek(this.FirstDayOfWeek);
 					int weekOfYear = currentInfo.Calendar.GetWeekOfYear(startTime, this.WeekRule, dayOfWeek);
 					text = this.afg + ' ' + weekOfYear + " - ";
 				}
@@ -723,7 +723,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					ab = new LinearGradientBrush(clipRectangle, JNSAG.a(this.acp.kz, this.acp.kx, 0.75f), JNSAG.a(acp.kx, acp.ky, .95f), 90f);
+					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.acp.kz, this.acp.kx, 0.75f), Utilities.BlendColors(acp.kx, acp.ky, .95f), 90f);
 				}
 				graphics.FillRectangle(ab, rectangle);
 				ab.Dispose();
@@ -820,7 +820,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					br = new LinearGradientBrush(rectangle, JNSAG.a(SystemColors.Window, acp.kx, .1f), SystemColors.Window, 90f);
+					br = new LinearGradientBrush(rectangle, Utilities.BlendColors(SystemColors.Window, acp.kx, .1f), SystemColors.Window, 90f);
 				}
 			}
 			else
@@ -1069,7 +1069,7 @@ namespace Janus.Windows.TimeLine
 				}
 				if (this.aff && (this.BottomTier.Interval == TimeLineInterval.Week))
 				{
-					System.DayOfWeek dayOfWeek = JNSAG.a(this.FirstDayOfWeek);
+					System.DayOfWeek dayOfWeek = Utilities.ConvertToSystemDayOfWeek(this.FirstDayOfWeek);
 					int weekOfYear = info1.Calendar.GetWeekOfYear(time, this.WeekRule, dayOfWeek);
 					text2 = this.afg + ' ' + weekOfYear + " - " + text2;
 				}

@@ -105,7 +105,7 @@ namespace Janus.Windows.TimeLine
 						currentStyle.aqy();
 					}
 				}
-				else if (JNSAG.a(range, WorkWeek, WorkStartTime, WorkEndTime))
+				else if (Utilities.RangeMatches(range, WorkWeek, WorkStartTime, WorkEndTime))
 				{
 					Rectangle rect = new Rectangle(x, base.h(), itemRenderWidth, clipRectangle.Bottom - base.h());
 					Brush b = style.a(rect);
@@ -392,7 +392,7 @@ namespace Janus.Windows.TimeLine
 					{
 						adk = new JNSM(this, adj, yb);
 						this.Controls.Add(adk);
-						Rectangle textBounds = JNSAG.a(adj.akf);
+						Rectangle textBounds = Utilities.ToRectangle(adj.akf);
 						int viewLeft = GetItemsAreaLeft(ClientRectangle.Left);
 						// The editor is clipped to the visible items area. Example: viewLeft 41, X
 						// 30 and Width 100 become X 41 and Width 89; it or iu is cleared on the
@@ -425,7 +425,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// Toggles adi's state on each tick; the timer stops once the counter exceeds 4.
 				adi.a(!adi.a());
-				Invalidate(JNSAG.a(adi.akf));
+				Invalidate(Utilities.ToRectangle(adi.akf));
 				afl++;
 				if (afl > 4)
 				{

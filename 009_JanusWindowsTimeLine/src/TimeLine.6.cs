@@ -1219,7 +1219,7 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// With a replacing value list, the mapped text wins. Unmapped values fall back to
-        /// GroupEmptyString when JNSAG.IsNullOrEmpty reports them, and to ToString otherwise.
+        /// GroupEmptyString when Utilities.IsNullOrEmpty reports them, and to ToString otherwise.
         /// </summary>
         internal string GetItemFieldFormattedValue(object value, TimeLineField field)
         {
@@ -1228,7 +1228,7 @@ namespace Janus.Windows.TimeLine
                 TimeLineValueListItem vItem = field.ValueList[value];
                 if (vItem == null)
                 {
-                    if (JNSAG.IsNullOrEmpty(value))
+                    if (Utilities.IsNullOrEmpty(value))
                     {
                         return field.GroupEmptyString;
                     }
@@ -1239,7 +1239,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                if (JNSAG.IsNullOrEmpty(value))
+                if (Utilities.IsNullOrEmpty(value))
                 {
                     return field.GroupEmptyString;
                 }

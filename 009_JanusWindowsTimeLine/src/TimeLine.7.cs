@@ -1207,7 +1207,7 @@ namespace Janus.Windows.TimeLine
 
 			if (ad() != null && adk != null)
 			{
-				Rectangle rectangle1 = JNSAG.a(adj.akf);
+				Rectangle rectangle1 = Utilities.ToRectangle(adj.akf);
 				// The editor's left edge may not enter the row header indent for its level. it and
 				// iu record whether the left or right edge was cut.
 				int num3 = ClientRectangle.Left + ael * adj.a() + 1;

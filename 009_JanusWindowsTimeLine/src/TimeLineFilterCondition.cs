@@ -537,33 +537,33 @@ namespace Janus.Windows.TimeLine
                 case ConditionOperator.Equal:
                     // Only Equal honours the field's CompareIgnoreCase setting; every other
                     // comparison uses the comparer's default case handling.
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null, this.field.CompareIgnoreCase) == 0);
+                    return (Utilities.CompareValues(leftObject, rightObject1, null, this.field.CompareIgnoreCase) == 0);
                 case ConditionOperator.NotEqual:
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) != 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) != 0);
                 case ConditionOperator.Between:
                     // Both bounds are inclusive: with value1 = 10 and value2 = 20, the values 10,
                     // 15 and 20 all match, while 9 and 21 do not.
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) >= 0 && FilterValueComparer.CompareValues(leftObject, rightObject2, null) <= 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) >= 0 && Utilities.Compare(leftObject, rightObject2, null) <= 0);
                 case ConditionOperator.Contains:
-                    return FilterValueComparer.CompareValuesToContain(leftObject, rightObject1);
+                    return Utilities.ContainsText(leftObject, rightObject1);
                 case ConditionOperator.EndsWith:
-                    return FilterValueComparer.CompareValuesToEndWith(leftObject, rightObject1);
+                    return Utilities.EndsWithText(leftObject, rightObject1);
                 case ConditionOperator.BeginsWith:
-                    return FilterValueComparer.CompareValuesToBeginWith(leftObject, rightObject1);
+                    return Utilities.StartsWithText(leftObject, rightObject1);
                 case ConditionOperator.GreaterThan:
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) > 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) > 0);
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) >= 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) >= 0);
                 case ConditionOperator.LessThan:
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) < 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) < 0);
                 case ConditionOperator.LessThanOrEqualTo:
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) <= 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) <= 0);
                 case ConditionOperator.NotBetween:
                     // NotBetween is the exact complement of Between, so with bounds 10 and 20 only
                     // values below 10 or above 20 match.
-                    return (FilterValueComparer.CompareValues(leftObject, rightObject1, null) < 0 || FilterValueComparer.CompareValues(leftObject, rightObject2, null) > 0);
+                    return (Utilities.Compare(leftObject, rightObject1, null) < 0 || Utilities.Compare(leftObject, rightObject2, null) > 0);
                 case ConditionOperator.NotContains:
-                    return !FilterValueComparer.CompareValuesToContain(leftObject, rightObject1);
+                    return !Utilities.ContainsText(leftObject, rightObject1);
                 // Any operator not listed here matches nothing.
                 default:
                     return false;

@@ -524,7 +524,7 @@ namespace Janus.Windows.TimeLine
             // stored back into this condition. Conversions that fail are ignored and leave the
             // value as it was, so a later comparison may see mixed types.
             object itemValue = this.TimeLine.GetValue(item, this.Field);
-            if (!JNSAG.IsNull(this.innerConditionValue1) && !JNSAG.IsNull(itemValue))
+            if (!Utilities.IsNull(this.innerConditionValue1) && !Utilities.IsNull(itemValue))
             {
                 try
                 {
@@ -532,7 +532,7 @@ namespace Janus.Windows.TimeLine
                 }
                 catch { }
             }
-            if (!JNSAG.IsNull(this.innerConditionValue2) && !JNSAG.IsNull(itemValue))
+            if (!Utilities.IsNull(this.innerConditionValue2) && !Utilities.IsNull(itemValue))
             {
                 try
                 {
@@ -581,33 +581,33 @@ namespace Janus.Windows.TimeLine
                     // Only Equal applies the field's CompareIgnoreCase setting; NotEqual and the
                     // ordering operators use the default comparison. innerField is dereferenced
                     // here, which the earlier Field check makes non-null.
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null, innerField.CompareIgnoreCase) == 0;
+                    return Utilities.CompareValues(itemValue, this.innerConditionValue1, null, innerField.CompareIgnoreCase) == 0;
                 case ConditionOperator.NotEqual:
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) != 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) != 0;
                 case ConditionOperator.Between:
                     // Both bounds are inclusive. For example, with Value1 = 10 and Value2 = 20,
                     // the values 10 and 20 both match, while 9 and 21 do not.
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) >= 0 && JNSAG.Compare(itemValue, this.innerConditionValue2, null) <= 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) >= 0 && Utilities.Compare(itemValue, this.innerConditionValue2, null) <= 0;
                 case ConditionOperator.Contains:
-                    return JNSAG.Contains(itemValue, this.innerConditionValue1);
+                    return Utilities.ContainsText(itemValue, this.innerConditionValue1);
                 case ConditionOperator.EndsWith:
-                    return JNSAG.EndsWith(itemValue, this.innerConditionValue1);
+                    return Utilities.EndsWithText(itemValue, this.innerConditionValue1);
                 case ConditionOperator.BeginsWith:
-                    return JNSAG.StartsWith(itemValue, this.innerConditionValue1);
+                    return Utilities.StartsWithText(itemValue, this.innerConditionValue1);
                 case ConditionOperator.GreaterThan:
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) > 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) >= 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) < 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) <= 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) <= 0;
                 case ConditionOperator.NotBetween:
                     // NotBetween is the exact complement of Between, so the bounds themselves do
                     // not match.
-                    return JNSAG.Compare(itemValue, this.innerConditionValue1, null) < 0 || JNSAG.Compare(itemValue, this.innerConditionValue2, null) > 0;
+                    return Utilities.Compare(itemValue, this.innerConditionValue1, null) < 0 || Utilities.Compare(itemValue, this.innerConditionValue2, null) > 0;
                 case ConditionOperator.NotContains:
-                    return !JNSAG.Contains(itemValue, this.innerConditionValue1);
+                    return !Utilities.ContainsText(itemValue, this.innerConditionValue1);
                 // Any operator not listed here never matches.
                 default:
                     return false;

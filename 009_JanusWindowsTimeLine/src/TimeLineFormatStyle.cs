@@ -1508,14 +1508,14 @@ namespace Janus.Windows.TimeLine
                 switch (predefinedStyle)
                 {
                     case PredefinedStyle.GroupRow:
-                        defaultBackColor = JNSAG.a(SystemColors.Control, SystemColors.Window, 0.27f);
+                        defaultBackColor = Utilities.BlendColors(SystemColors.Control, SystemColors.Window, 0.27f);
                         defaultBackColorGradient = SystemColors.Control;
                         defaultGradientMode = Janus.Windows.TimeLine.BackgroundGradientMode.Horizontal;
                         break;
                     case PredefinedStyle.RowHeader:
                     case PredefinedStyle.Header:
                     case PredefinedStyle.UpperScale:
-						defaultBackColor = JNSAG.a(SystemColors.Control, SystemColors.Window, 0.27f);
+						defaultBackColor = Utilities.BlendColors(SystemColors.Control, SystemColors.Window, 0.27f);
                         defaultBackColorGradient = SystemColors.Control;
                         defaultGradientMode = Janus.Windows.TimeLine.BackgroundGradientMode.Vertical;
                         break;
@@ -1525,7 +1525,7 @@ namespace Janus.Windows.TimeLine
 
                     case PredefinedStyle.Selected:
                         // An equal 50/50 weighting of the highlight and window colours.
-                        defaultBackColor = JNSAG.a(SystemColors.Highlight, SystemColors.Window, (float)50 / (float)100);
+                        defaultBackColor = Utilities.BlendColors(SystemColors.Highlight, SystemColors.Window, (float)50 / (float)100);
                         defaultGradientMode = Janus.Windows.TimeLine.BackgroundGradientMode.Solid;
                         break;
 
@@ -1564,7 +1564,7 @@ namespace Janus.Windows.TimeLine
                     break;
 
                 case PredefinedStyle.Selected:
-                    defaultBackColor = JNSAG.a(SystemColors.Highlight, SystemColors.Window, (float)50 / (float)100);
+                    defaultBackColor = Utilities.BlendColors(SystemColors.Highlight, SystemColors.Window, (float)50 / (float)100);
                     defaultGradientMode = Janus.Windows.TimeLine.BackgroundGradientMode.Solid;
                     break;
 

@@ -83,7 +83,7 @@ namespace Janus.Windows.TimeLine
 
 			// A null group value skips all formatting and leaves the caption empty, so it falls
 			// through to the field's GroupEmptyString below.
-			if (!JanusObject.IsNull(groupValue))
+			if (!Utilities.IsNull(groupValue))
 			{
 				// First, try to use IFormattable.
 				if (group.GroupFormatMode == FormatMode.UseIFormattable && typeof(IFormattable).IsAssignableFrom(groupValue.GetType()) && group.GroupFormatString.Length > 0)
@@ -248,7 +248,7 @@ namespace Janus.Windows.TimeLine
 						if (field != null)
 						{
 							val = GetSubTotal(field, headerTotal.AggregateFunction, headerTotal.FilterCondition);
-							if (!JanusObject.IsNull(val))
+							if (!Utilities.IsNull(val))
 							{
 								// In IFormattable mode the value is formatted with a null
 								// provider, which means the current culture. Without a format
@@ -356,7 +356,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (!JanusObject.IsNull(val))
+							if (!Utilities.IsNull(val))
 							{
 								if (currentMax == null)
 								{
@@ -383,7 +383,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (!JanusObject.IsNull(val))
+							if (!Utilities.IsNull(val))
 							{
 								if (currentMin == null)
 								{
@@ -412,7 +412,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (JanusObject.IsNumeric(val))
+							if (Utilities.IsNumeric(val))
 							{
 								acc += Convert.ToDouble(val);
 								cnt++;
@@ -435,7 +435,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (JanusObject.IsNumeric(val))
+							if (Utilities.IsNumeric(val))
 							{
 								acc += Convert.ToDouble(val);
 								cnt++;
@@ -455,7 +455,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (!JanusObject.IsNull(val))
+							if (!Utilities.IsNull(val))
 								cnt++;
 						}
 					}
@@ -475,7 +475,7 @@ namespace Janus.Windows.TimeLine
 						{
 							val = node.GetTimeLineItem().GetValue(field);
 
-							if (JanusObject.IsNumeric(val))
+							if (Utilities.IsNumeric(val))
 							{
 								double f = Convert.ToDouble(val);
 								acc += f;

@@ -1269,7 +1269,7 @@ namespace Janus.Windows.TimeLine
                 // control's flat border is drawn.
                 if (!grayShading)
                 {
-                    JNSAG.a(e.Graphics, Pens.Black, bounds);
+                    Utilities.DrawRectangleBorder(e.Graphics, Pens.Black, bounds);
                 }
                 else
                 {
@@ -1343,7 +1343,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (item.b())
                 {
-                    System.Drawing.Rectangle visibleBounds = System.Drawing.Rectangle.Intersect(bounds, JNSAG.a(item.akf));
+                    System.Drawing.Rectangle visibleBounds = System.Drawing.Rectangle.Intersect(bounds, Utilities.ToRectangle(item.akf));
                     if (!visibleBounds.IsEmpty)
                     {
                         TimeLineFormatStyle style = itemStyle;
@@ -1399,7 +1399,7 @@ namespace Janus.Windows.TimeLine
                         timeLine.a(g, stringFormat, item, imageIndex, itemsLeft, style, itemBarStyle, bounds);
                         if (!grayShading)
                         {
-                            JNSAG.a(g, Pens.Black, JNSAG.a(item.akf));
+                            Utilities.DrawRectangleBorder(g, Pens.Black, Utilities.ToRectangle(item.akf));
                         }
                         style.aqy();
                         itemBarStyle.aqy();
@@ -1837,7 +1837,7 @@ namespace Janus.Windows.TimeLine
             else
             {
                 g.FillRectangle(Brushes.White, headerBounds);
-                JNSAG.a(g, pen, headerBounds);
+                Utilities.DrawRectangleBorder(g, pen, headerBounds);
             }
             if (previousRow != null)
             {
@@ -1893,18 +1893,18 @@ namespace Janus.Windows.TimeLine
             box.Y = area.Y + (area.Height - box.Height) / 2;
             box.Width += 1;
             box.Height += 1;
-            JNSAG.a(g, Pens.Black, area);
+            Utilities.DrawRectangleBorder(g, Pens.Black, area);
             box.Inflate(-2, -2);
             if (isHeader)
             {
                 System.Drawing.Image image = null;
                 if (expanded)
                 {
-                    image = JNSAG.a(global::b.a("ᓎᓡᓙᓊᓗᓍᓎᓍᒗᓋᓖᓙ"));
+                    image = Utilities.LoadBitmap(global::b.a("ᓎᓡᓙᓊᓗᓍᓎᓍᒗᓋᓖᓙ"));
                 }
                 else
                 {
-                    image = JNSAG.a(global::b.a("ᓌᓘᓕᓕᓊᓙᓜᓎᓍᒗᓋᓖᓙ"));
+                    image = Utilities.LoadBitmap(global::b.a("ᓌᓘᓕᓕᓊᓙᓜᓎᓍᒗᓋᓖᓙ"));
                 }
                 // If the image is missing for a header box, nothing is drawn inside.
                 if ((object)image != null)

@@ -128,7 +128,7 @@ namespace Janus.Windows.TimeLine
                 bounds.Height -= 4;
             }
 
-            bounds = JNSAG.a(gfx, SystemPens.ControlDarkDark, bounds);
+            bounds = Utilities.DrawRectangleBorder(gfx, SystemPens.ControlDarkDark, bounds);
             format.Alignment = StringAlignment.Near;
             format.LineAlignment = StringAlignment.Center;
             if (!this.WordWrap)
@@ -198,7 +198,7 @@ namespace Janus.Windows.TimeLine
             {
                 IntPtr windowHandle = JNSAI.b(IntPtr.Zero);
 
-                Graphics gfx = JNSAG.a(windowHandle);
+                Graphics gfx = Utilities.GraphicsFromHdc(windowHandle);
 
                 this.Size = gfx.MeasureString(this.Text, this.TooltipFont, 0).ToSize();
                 this.Size.Height++;
@@ -209,7 +209,7 @@ namespace Janus.Windows.TimeLine
             else if (this.Size.Height == 0)
             {
                 IntPtr windowHandle = JNSAI.b(IntPtr.Zero);
-                Graphics gfx = JNSAG.a(windowHandle);
+                Graphics gfx = Utilities.GraphicsFromHdc(windowHandle);
                 this.Size.Height = (int)gfx.MeasureString(this.Text, this.TooltipFont, this.Size.Width).Height + 1;
                 gfx.Dispose();
                 JNSAI.aqh(IntPtr.Zero, windowHandle);
@@ -693,7 +693,7 @@ namespace Janus.Windows.TimeLine
             JNSAI.a(m.HWnd, ref rc);
 
             Rectangle rectangle = new Rectangle(0, 0, rc.c - rc.a, rc.d - rc.b);
-            Graphics gfx = JNSAG.a(hdc);
+            Graphics gfx = Utilities.GraphicsFromHdc(hdc);
             // Drawing goes to a bitmap first and is copied in one step, which avoids flicker.
             Bitmap image = new Bitmap(rectangle.Width, rectangle.Height);
             Graphics gfxImage = Graphics.FromImage(image);

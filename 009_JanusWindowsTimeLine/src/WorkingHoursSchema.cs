@@ -306,7 +306,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (exceptionDay.DateRange.End > dateRange.Start)
 					{ /* The ExceptionDay (dateRange of the exceptionDay) is within or intersect the dateRange given. */
-						if (JNSAG.RangeContainsTimeFrame(dateRange, exceptionDay.HourRange.DayOfWeek, exceptionDay.HourRange.StartTime, exceptionDay.HourRange.EndTime))
+						if (Utilities.RangeMatches(dateRange, exceptionDay.HourRange.DayOfWeek, exceptionDay.HourRange.StartTime, exceptionDay.HourRange.EndTime))
 						{
 							loadedCollection.Add(exceptionDay.HourRange);
 						}
@@ -322,10 +322,10 @@ namespace Janus.Windows.TimeLine
 		internal TimeLineHourRangeCollection GetCollectionForDateRange(DateRange dateRange)
 		{
 			TimeLineHourRangeCollection loadedCollection = new TimeLineHourRangeCollection(null);
-			JNSAG.FixWeekDayValue(dateRange.Start.DayOfWeek);
+			Utilities.FromSystemDayOfWeek(dateRange.Start.DayOfWeek);
 			foreach (TimeLineHourRange range in this.WorkingHoursRange)
 			{
-				if (JNSAG.RangeContainsTimeFrame(dateRange, range.DayOfWeek, range.StartTime, range.EndTime))
+				if (Utilities.RangeMatches(dateRange, range.DayOfWeek, range.StartTime, range.EndTime))
 				{
 					loadedCollection.Add(range);
 				}

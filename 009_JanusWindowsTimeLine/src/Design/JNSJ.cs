@@ -190,7 +190,7 @@ namespace Janus.Windows.TimeLine.Design
 				{
 					e.Graphics.FillRectangle(SystemBrushes.Control, rect);
 				}
-				JNSAG.a(e.Graphics, SystemPens.ControlDark, rect);
+				Utilities.DrawRectangleBorder(e.Graphics, SystemPens.ControlDark, rect);
 				#endregion
 			}
 			if (textBox1.Visible)
@@ -202,7 +202,7 @@ namespace Janus.Windows.TimeLine.Design
 				{
 					e.Graphics.FillRectangle(SystemBrushes.Control, rect);
 				}
-				JNSAG.a(e.Graphics, SystemPens.ControlDark, rect);
+				Utilities.DrawRectangleBorder(e.Graphics, SystemPens.ControlDark, rect);
 				#endregion
 			}
 
@@ -218,7 +218,7 @@ namespace Janus.Windows.TimeLine.Design
 				rect = this.ClientRectangle;
 				rect.Size = min_height;
 				Pen pen = SystemPens.Highlight;
-				JNSAG.a(e.Graphics, pen, rect);
+				Utilities.DrawRectangleBorder(e.Graphics, pen, rect);
 			}
 		}
 
@@ -402,7 +402,7 @@ namespace Janus.Windows.TimeLine.Design
 					// named TimeLineField property, converted to a string.
 					if (flat == null)
 					{
-						a.Add(new ObjectName(f, JNSAG.a(_TimeLine, f)));
+						a.Add(new ObjectName(f, Utilities.GetObjectDisplayName(_TimeLine, f)));
 					}
 					else
 					{

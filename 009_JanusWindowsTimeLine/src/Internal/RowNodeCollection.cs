@@ -207,7 +207,7 @@ namespace Janus.Windows.TimeLine.Internal
 			foreach (RowNode node in innerList)
 			{
 				groupMatch =
-					JNSAG.a(row.Record.arg(this.associatedGroup.ail), node.Item, null,
+					Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.ail), node.Item, null,
 								 this.Group.GroupInterval) == 0;
 
 				if (groupMatch)
@@ -245,7 +245,7 @@ namespace Janus.Windows.TimeLine.Internal
 				bool done = false;
 				for (int cont = 0; cont < this.innerList.Count; cont++)
 				{
-					c = JNSAG.a(row.Record.arg(this.associatedGroup.ail), this[cont].Item, null, this.Group.GroupInterval);
+					c = Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.ail), this[cont].Item, null, this.Group.GroupInterval);
 					// Flips the comparison for descending groups so the same "insert before first
 					// c <= 0" rule applies.
 					if (this.associatedGroup.SortOrder == SortOrder.Descending)
@@ -294,7 +294,7 @@ namespace Janus.Windows.TimeLine.Internal
 				// The first row always starts a group, since groupMatch begins true.
 				if (newNode != null)
 					groupMatch =
-						!(JNSAG.a(
+						!(Utilities.CompareByInterval(
 							node.Record.a(group),
 							newNode.Item,
 							null,
