@@ -265,9 +265,9 @@ namespace SqlServerStub
         int CallProc(string name, List<ExecArg> args, List<object> values, Frame caller, out object[] outs)
         {
             outs = new object[args.Count];
-            if (NoopProcs.Contains(name)) return 0;
             string db = null; int dot = name.IndexOf('.');
             if (dot > 0) { db = name.Substring(0, dot); name = name.Substring(dot + 1); }
+            if (NoopProcs.Contains(name)) return 0;
             if (db != null && !db.Equals(Database, StringComparison.OrdinalIgnoreCase))
             {
                 string back = Database; Open(db);

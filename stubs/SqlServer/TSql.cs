@@ -399,7 +399,7 @@ namespace SqlServerStub
             var parts = new List<string>();
             parts.Add(Cur.K == K.Id ? Ident() : throw Err());
             while (AcceptOp(".")) parts.Add(IsOp(".") ? "" : Ident());
-            while (parts.Count > 1 && (parts[parts.Count - 2] == "" || parts[parts.Count - 2].Equals("dbo", StringComparison.OrdinalIgnoreCase))) parts.RemoveAt(parts.Count - 2);
+            // db.schema.name and db..name name another database; schema.name is the name
             return parts.Count > 2 ? parts[0] + "." + parts[parts.Count - 1] : parts[parts.Count - 1];
         }
 
@@ -418,7 +418,12 @@ namespace SqlServerStub
             if (Is("DATABASE"))
             {
                 p++; var s = new Stmt { Kind = alter ? "noop" : "createdb", Name = Ident() };
-                SkipToStatement(false); return s;
+                // ON (...) LOG ON (...) COLLATE x / SET option [WITH ROLLBACK IMMEDIATE]: kept by nothing here
+                if (alter) Accept("SET");
+                int depth = 0;
+                while (Cur.K != K.End && !(depth == 0 && (IsOp(";") || (Cur.U != null && StatementStart.Contains(Cur.U) && !(Is("ROLLBACK") && t[p - 1].U == "WITH")))))
+                { if (IsOp("(")) depth++; else if (IsOp(")")) depth--; p++; }
+                return s;
             }
             if (Is("INDEX"))
             {
@@ -633,7 +638,8 @@ namespace SqlServerStub
             if (Cur.K == K.Var) { string v = Cur.S.ToLowerInvariant(); p++; return v; }
             string n = ObjectName();
             int dot = n.IndexOf('.');
-            if (dot > 0) { db.Attach(n.Substring(0, dot)); }
+            if (dot > 0 && (Db2Sys(n.Substring(dot + 1)) != n.Substring(dot + 1) || n.Substring(0, dot).Equals(db.Database, StringComparison.OrdinalIgnoreCase))) n = n.Substring(dot + 1);
+            else if (dot > 0) db.Attach(n.Substring(0, dot));
             temp = n.StartsWith("#");
             return n;
         }
