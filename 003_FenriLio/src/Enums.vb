@@ -198,6 +198,7 @@ Public Class Enums
 	End Enum
 
 	Public Enum eDealTypes
+		eAllDeals = 0
 		eFinancingDeal = 1
 		eBrokerageDeal
 		eLeasingDeal
@@ -307,6 +308,7 @@ Public Class Enums
 		vbInches = 1
 		vbPixels
 		vbCentimeters
+		vbPoints
 	End Enum
 
        ''' <summary>

@@ -78,14 +78,14 @@ Public Class SRBLAddressBook
         Dim objSecBL As SRBLUserSecurity = New SRBLUserSecurity
 
         'Check to see if the user has SeeAllContacts rights
-        If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eSeeAllContacts) Then
-            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditAllContacts) Then
+        If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewContactsOfOthers) Then
+            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
                 blnRetVal = objAddressBook.SearchProfile(PropTable, ContactProfile, 0, "")
             Else
                 blnRetVal = objAddressBook.SearchProfile(PropTable, ContactProfile, UserUC, "")
             End If
         Else
-            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditAllContacts) Then
+            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
                 blnRetVal = objAddressBook.SearchProfile(PropTable, ContactProfile, 0, UserID)
             Else
                 blnRetVal = objAddressBook.SearchProfile(PropTable, ContactProfile, UserUC, UserID)
@@ -620,7 +620,7 @@ Public Class SRBLAddressBook
         Dim objSecBL As SRBLUserSecurity = New SRBLUserSecurity
         'Check to see if the user has CanEditAllContacts rights
 
-        If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditAllContacts) Then
+        If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
             dt = objAddressBook.SearchProfileReverse(SearchProfile, IncludeInactive, IncludeProfileBlanks, "")
         Else
             dt = objAddressBook.SearchProfileReverse(SearchProfile, IncludeInactive, IncludeProfileBlanks, UserID)
@@ -667,7 +667,7 @@ Public Class SRBLAddressBook
             Dim dt As DataTable
 
             'Check to see if the user has SeeAllContacts rights
-            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eSeeAllContacts) Or UserIDs = "" Or SoftwareLevel = FenriLio.Enums.eSoftwareLevel.LevelOne Or DoNotRestrict Then
+            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewContactsOfOthers) Or UserIDs = "" Or SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Or DoNotRestrict Then
                 Return True
             End If
 
@@ -695,7 +695,7 @@ Public Class SRBLAddressBook
         'The user can edit the Contact if he is an Owner, if the Contact has no Owner and he has the
         'CanEditOwnerUnassignedContacts right, or if he is not an Owner and has the CanEditContact right.
 
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.LevelOne Then Return True
+        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then Return True
 
         'Determine if there is an Owner in the Ownership graph for this Contact
 
@@ -719,7 +719,7 @@ Public Class SRBLAddressBook
         'Security right. If the user has the CanEditOwnerUnassignedContacts then return True.
         If blnIsOwned = False Then
             objSecBL = New SRBLUserSecurity
-            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditOwnerUnassignedContacts) Then
+            If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactOwnership) Then
                 Return True
             Else
                 Return False
@@ -743,7 +743,7 @@ Public Class SRBLAddressBook
             'Check CanEditContact right
             If blnIsOwner = False Then
                 objSecBL = New SRBLUserSecurity
-                If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditContact) Then
+                If objSecBL.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
                     Return True
                 End If
             End If
@@ -815,7 +815,7 @@ Public Class SRBLAddressBook
             End If
 
             'Limit Contacts to public ones and those the user watches or owns unless you have SeeAllContacts rights
-            If CInt(SoftwareLevel) > 1 And Not objSecBL.HasSecurityRight(dsSecurityRights, eSecurityRight.eSeeAllContacts) And Not OnlyMyContacts Then
+            If CInt(SoftwareLevel) > 1 And Not objSecBL.HasSecurityRight(dsSecurityRights, eSecurityRight.eViewContactsOfOthers) And Not OnlyMyContacts Then
                 SQL = SQL & " LEFT OUTER JOIN tblABookRelatedUsers ABRU WITH (NOLOCK) ON tblAddressBook.ABookUniqueCode = ABRU.ABookUC_FK"
 
                 whereclause = whereclause & " AND ( ( ABRU.UserID_FK IN ('" & Replace(FenriLio.Functions.SQLFormat.Apostrophe(UserIDs), ",", "','") & "')" _

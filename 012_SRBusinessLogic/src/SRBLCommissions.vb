@@ -61,9 +61,9 @@ Public Class SRBLCommissions
         Dim sec As New SRBLUserSecurity
 
         ' Rights are read from the shared clsSYSATRAGlobal.dsSecurityRights set.
-        If sec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, Enums.eSecurityRight.sr_LookAtEveryonesCommission) Then
+        If sec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, Enums.eSecurityRight.eViewCommissionsOfOthers) Then
             Return True
-        ElseIf sec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, Enums.eSecurityRight.sr_LookAtYourselfCommission) Then
+        ElseIf sec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, Enums.eSecurityRight.eViewCommissionsOnMyDeals) Then
             If objCommissions.CanUserViewThisCommission(DealUC, ABookUCs, TableUC, RecordUC) Then
                 Return True
             Else
@@ -118,15 +118,15 @@ Public Class SRBLCommissions
         ' uniquecode is passed to GetCommissions as CommissionTableUC_FK: 10 for financing, 11
         ' for brokerage, 12 for leasing. If no branch matches, dealtype and uniquecode stay 0.
         If TypeOf deal Is clsDealFinancing Then
-            dealtype = Enums.eDealTypes.dealfinancing
+            dealtype = Enums.eDealTypes.eFinancingDeal
             dealquoteofferuc = CType(deal, clsDealFinancing).DealFinancingUC
             uniquecode = 10
         ElseIf TypeOf deal Is clsDealBrokerage Then
-            dealtype = Enums.eDealTypes.dealbrokerage
+            dealtype = Enums.eDealTypes.eBrokerageDeal
             dealquoteofferuc = CType(deal, clsDealBrokerage).DealBrokerageUC
             uniquecode = 11
         ElseIf TypeOf deal Is clsDealLeasing Then
-            dealtype = Enums.eDealTypes.dealleasing
+            dealtype = Enums.eDealTypes.eLeasingDeal
             dealquoteofferuc = CType(deal, clsDealLeasing).DealLeasingUC
             uniquecode = 12
         End If
@@ -144,7 +144,7 @@ Public Class SRBLCommissions
         If quoteofferuc <> 0 And comms Is Nothing Then
             comms = New clsCommissions
             Select Case dealtype
-                Case Enums.eDealTypes.dealbrokerage '2
+                Case Enums.eDealTypes.eBrokerageDeal '2
                     ' Brokerage order is the buyer's last price first, then the deal's asking
                     ' price. Val stops at the first character it cannot read, so "250,000"
                     ' gives 250 and text with no leading digits gives 0, which triggers the
@@ -156,7 +156,7 @@ Public Class SRBLCommissions
                     If Val(comms.CommissionBusinessAmount) = 0.0# Then
                         comms.CommissionBusinessAmount = CStr(Val(CType(deal, clsDealBrokerage).DealBrokerageAskingPrice))
                     End If
-                Case Enums.eDealTypes.dealfinancing '1
+                Case Enums.eDealTypes.eFinancingDeal '1
                     ' Financing takes the first nonzero of three values. For example, received
                     ' quote "0", amount requested "0" and loan amount "1500000" give
                     ' "1500000".
@@ -171,7 +171,7 @@ Public Class SRBLCommissions
                             comms.CommissionBusinessAmount = CStr(Val(CType(deal, clsDealFinancing).DealFinancingLoanAmount))
                         End If
                     End If
-                Case Enums.eDealTypes.dealleasing '3
+                Case Enums.eDealTypes.eLeasingDeal '3
                     ' Leasing falls back from the tenant's last price to the landlord's last
                     ' price on the same offer. The deal's own fields are not used.
                     Dim offer As clsDealLeasingOffer = GetOfferFromDealLeasingObject(deal, quoteofferuc)

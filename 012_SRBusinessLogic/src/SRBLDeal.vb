@@ -51,7 +51,7 @@ Public Class SRBLDeal
         Dim objSecurity As New SRBLUserSecurity
         Dim ds, newds As DataSet
 
-        If objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eSeeAllDeals) = True Then
+        If objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) = True Then
             ds = objDeal.GetDealListByProperty(propertyuc, "")
         Else
             ds = objDeal.GetDealListByProperty(propertyuc, UserID)
@@ -93,13 +93,13 @@ Public Class SRBLDeal
     End Function
 
     Public Function CanUserEditDeal(ByVal UserUCs As String, ByVal DealUC As Integer) As Boolean
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.SmallSingleuser Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             Return True
         End If
 
         Dim dt As DataTable
         Dim objSecurity As New SRBLUserSecurity
-        If objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditEverybodysDeals) Then
+        If objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditDealsOfOthers) Then
 
             Return True
         End If
@@ -135,34 +135,34 @@ Public Class SRBLDeal
             " INNER JOIN tblProperty  P ON P.PropertyUC=D.PropertyUC_FK INNER JOIN tblDealTypes ON D.DealType_FK=tblDealTypes.DealTypeUC"
 
 
-        If dealtype = FenriLio.Enums.eDealTypes.UnknownDeal Then
-            sql = sql & " LEFT JOIN tblDealFinancing DF ON D.DealUC=DF.DealFinancingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.FinancingDeal & _
-            " LEFT JOIN tblDealBrokerage DB ON D.DealUC=DB.DealBrokerageDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.BrokerageDeal & _
-            " LEFT JOIN tblDealLeasing DL ON D.DealUC=DL.DealLeasingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.LeaseDeal
+        If dealtype = FenriLio.Enums.eDealTypes.eAllDeals Then
+            sql = sql & " LEFT JOIN tblDealFinancing DF ON D.DealUC=DF.DealFinancingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eFinancingDeal & _
+            " LEFT JOIN tblDealBrokerage DB ON D.DealUC=DB.DealBrokerageDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eBrokerageDeal & _
+            " LEFT JOIN tblDealLeasing DL ON D.DealUC=DL.DealLeasingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eLeasingDeal
         End If
 
-        If dealtype = FenriLio.Enums.eDealTypes.FinancingDeal Then
-            sql = sql & " INNER JOIN tblDealFinancing DF ON D.DealUC=DF.DealFinancingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.FinancingDeal
+        If dealtype = FenriLio.Enums.eDealTypes.eFinancingDeal Then
+            sql = sql & " INNER JOIN tblDealFinancing DF ON D.DealUC=DF.DealFinancingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eFinancingDeal
         End If
 
-        If dealtype = FenriLio.Enums.eDealTypes.BrokerageDeal Then
-            sql = sql & " INNER JOIN tblDealBrokerage DB ON D.DealUC=DB.DealBrokerageDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.BrokerageDeal
+        If dealtype = FenriLio.Enums.eDealTypes.eBrokerageDeal Then
+            sql = sql & " INNER JOIN tblDealBrokerage DB ON D.DealUC=DB.DealBrokerageDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eBrokerageDeal
         End If
 
-        If dealtype = FenriLio.Enums.eDealTypes.LeaseDeal Then
-            sql = sql & " INNER JOIN tblDealLeasing DL ON D.DealUC=DL.DealLeasingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.LeaseDeal
+        If dealtype = FenriLio.Enums.eDealTypes.eLeasingDeal Then
+            sql = sql & " INNER JOIN tblDealLeasing DL ON D.DealUC=DL.DealLeasingDealUC_FK AND D.DealType_FK=" & FenriLio.Enums.eDealTypes.eLeasingDeal
         End If
 
         extrasql = "WHERE D.Deleted = 0 AND P.PropertyDeleted=0"
 
         If includearchived = False Then
-            If dealtype = FenriLio.Enums.eDealTypes.UnknownDeal Or dealtype = FenriLio.Enums.eDealTypes.FinancingDeal Then
+            If dealtype = FenriLio.Enums.eDealTypes.eAllDeals Or dealtype = FenriLio.Enums.eDealTypes.eFinancingDeal Then
                 extrasql &= " AND ISNULL(DF.DealFinancingArchived,0)=0"
             End If
-            If dealtype = FenriLio.Enums.eDealTypes.UnknownDeal Or dealtype = FenriLio.Enums.eDealTypes.BrokerageDeal Then
+            If dealtype = FenriLio.Enums.eDealTypes.eAllDeals Or dealtype = FenriLio.Enums.eDealTypes.eBrokerageDeal Then
                 extrasql &= " AND ISNULL(DB.DealBrokerageArchived,0)=0"
             End If
-            If dealtype = FenriLio.Enums.eDealTypes.UnknownDeal Or dealtype = FenriLio.Enums.eDealTypes.LeaseDeal Then
+            If dealtype = FenriLio.Enums.eDealTypes.eAllDeals Or dealtype = FenriLio.Enums.eDealTypes.eLeasingDeal Then
                 extrasql &= " AND ISNULL(DL.DealLeasingArchived,0)=0"
             End If
         End If
@@ -186,7 +186,7 @@ Public Class SRBLDeal
             sql = sql & " LEFT OUTER JOIN dbo.tblPropertyRelatedSalespeople PS ON PS.PropertyRelatedSalespeoplePropertyUC_FK = P.[PropertyUC] LEFT OUTER JOIN dbo.tblDealRelatedSalespeople DS ON DS.DealRelatedSalespeopleDealUC_FK = D.DealUC"
             'Private Deals visible only to the salespeople or to Admins
             Dim quoteducs As String = FenriLio.Functions.SQLFormat.Apostrophe(userucs)
-            extrasql = extrasql & " AND (P.[PropertyPrivate]=0 OR (PS.PropertyRelatedSalespeopleABookUC_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR DS.DealRelatedSalespeopleABookUniqueCode_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR " & IIf(objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eSeeAllPrivateProperties), "1", "0") & "=1 ) ) AND (" & IIf(objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eSeeUnapprovedDeals), "1", "0") & "=1 OR D.ApprovalStatus=3 OR P.PropertyPrivate=1 OR D.DealType_FK=1 OR D.DealType_FK=3 OR (PS.PropertyRelatedSalespeopleABookUC_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR DS.DealRelatedSalespeopleABookUniqueCode_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')))) "
+            extrasql = extrasql & " AND (P.[PropertyPrivate]=0 OR (PS.PropertyRelatedSalespeopleABookUC_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR DS.DealRelatedSalespeopleABookUniqueCode_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR " & IIf(objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers), "1", "0") & "=1 ) ) AND (" & IIf(objSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eApproveTransactions), "1", "0") & "=1 OR D.ApprovalStatus=3 OR P.PropertyPrivate=1 OR D.DealType_FK=1 OR D.DealType_FK=3 OR (PS.PropertyRelatedSalespeopleABookUC_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')) OR DS.DealRelatedSalespeopleABookUniqueCode_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & quoteducs & "' , ',')))) "
         End If
 
         If extrajoin <> "" Then

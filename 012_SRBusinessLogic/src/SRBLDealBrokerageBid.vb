@@ -23,7 +23,7 @@ Public Class SRBLDealBrokerageBid
         Dim oldbid As New clsDealBrokerageBid
         Try
             ' The check runs only above NonProfessional. At that level any bid is saved as given.
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > clsSYSATRAGlobal.enumSoftwareLevel.NonProfessional Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > Enums.eSoftwareLevel.eBasic Then
                 ' A bid is rejected only when bidder, broker and price are all empty. Any one of
                 ' them filled lets it through.
                 If brokbid.DealBrokerageBidBidderUC_FK = "" And brokbid.DealBrokerageBidBrokerUC_FK = "" And brokbid.DealBrokerageBidPrice = "" Then

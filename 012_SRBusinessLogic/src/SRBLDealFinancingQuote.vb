@@ -27,7 +27,7 @@ Public Class SRBLDealFinancingQuote
         Try
             ' Validation and history run only above NonProfessional. At that level a quote is
             ' saved exactly as given.
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > clsSYSATRAGlobal.enumSoftwareLevel.NonProfessional Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > Enums.eSoftwareLevel.eBasic Then
                 ' A quote is rejected only when bank, banker, broker and received quote are all
                 ' empty. Any one of them filled lets it through.
                 If financingquote.DealFinancingQuoteBankUC_FK = "" And financingquote.DealFinancingQuoteBankerUC_FK = "" And financingquote.DealFinancingQuoteBrokerUC_FK = "" And financingquote.DealFinancingQuoteReceivedQuote = "" Then
@@ -42,7 +42,7 @@ Public Class SRBLDealFinancingQuote
 
             SaveDealFinancingQuote = objDealFinancingQuote.SaveDealFinancingQuote(financingquote)
 
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > clsSYSATRAGlobal.enumSoftwareLevel.NonProfessional Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > Enums.eSoftwareLevel.eBasic Then
                 ' The quote is reloaded so the history compares what is now stored, not what the
                 ' caller passed in.
                 financingquote = objDealFinancingQuote.GetDealFinancingQuote(CLng(financingquote.DealFinancingQuoteUC))

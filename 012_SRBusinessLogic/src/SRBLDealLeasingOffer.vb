@@ -16,7 +16,7 @@ Public Class SRBLDealLeasingOffer
         Dim dl_offer_history As Boolean
 
         Try
-            If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.SRSL1 Then
+            If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
 
                 ' The stored offer must be read before the save overwrites it. An offer whose
                 ' UC is "0" has no stored copy, so the empty clsDealLeasingOffer stays as the
@@ -28,7 +28,7 @@ Public Class SRBLDealLeasingOffer
 
             dl_offer_history = objDealLeasingOffer.SaveDealLeasingOffer(dealleasingoffer)
 
-            If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.SRSL1 Then
+            If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
                 ' Rereading after the save makes history compare stored values rather than
                 ' what the caller passed. Reassigning the ByVal parameter does not change the
                 ' caller's reference.

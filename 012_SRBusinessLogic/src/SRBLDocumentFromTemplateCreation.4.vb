@@ -43,10 +43,10 @@ Partial Public Class SRBLDocumentFromTemplateCreation
 
         ' When the record is not a property, the first property in the match collection
         ' supplies the table and record, so the picker lists that property's pictures.
-        If Not tableuc = eTable.Properties Then
+        If Not tableuc = eTables.ePropertyTable Then
             For i = 0 To matchcol.Count - 1
                 If TypeOf matchcol(i).obj Is clsProperty Then
-                    tableuc = eTable.Properties
+                    tableuc = eTables.ePropertyTable
                     recorduc = CType(CType(matchcol(i).obj, clsProperty).PropertyUC, Long)
                     Exit For
                 End If
@@ -83,8 +83,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 PicturePath = PickPictureForm.OpenForm(tableuc, recorduc, "Please select Picture #" & PicNum, DocsPath, False, "")
             End If
 
-            PictureLeftMargin = ScaleX(8.5, eScaleModeConstants.smInches, eScaleModeConstants.smPixels) - tempSheet.PageSetup.leftmargin - tempSheet.PageSetup.rightmargin
-            PictureTopMargin = ScaleY(11, eScaleModeConstants.smInches, eScaleModeConstants.smPixels) - tempSheet.PageSetup.topmargin - tempSheet.PageSetup.bottommargin
+            PictureLeftMargin = ScaleX(8.5, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels) - tempSheet.PageSetup.leftmargin - tempSheet.PageSetup.rightmargin
+            PictureTopMargin = ScaleY(11, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels) - tempSheet.PageSetup.topmargin - tempSheet.PageSetup.bottommargin
             ' Orientation 1 is portrait. Otherwise the page sides swap.
             pictureWidthOnPage = IIf(tempSheet.PageSetup.orientation = 1, PictureLeftMargin, PictureTopMargin) - tempSheet.PageSetup.leftmargin - tempSheet.PageSetup.rightmargin
             pictureHeightOnPage = IIf(tempSheet.PageSetup.orientation = 1, PictureTopMargin, PictureLeftMargin) - tempSheet.PageSetup.topmargin - tempSheet.PageSetup.bottommargin
@@ -100,14 +100,14 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     If Val(text) <> 0 Then
                         arrText = Split(text, ":")
                         If arrText.Length = 2 Then
-                            pictureWidth = GetMeasureFromStringX(arrText(LBound(arrText)), eScaleModeConstants.smPixels)
-                            pictureHeight = GetMeasureFromStringY(arrText(UBound(arrText)), eScaleModeConstants.smPixels)
+                            pictureWidth = GetMeasureFromStringX(arrText(LBound(arrText)), eScaleModeConstants.vbPixels)
+                            pictureHeight = GetMeasureFromStringY(arrText(UBound(arrText)), eScaleModeConstants.vbPixels)
                             If pictureWidth <= 0 Or pictureHeight <= 0 Then convert = True
                         Else
                             convert = True
                         End If
                     Else
-                        GetPictureSize(PicturePath, PictureWidth1, PictureHeight1, eScaleModeConstants.smPixels)
+                        GetPictureSize(PicturePath, PictureWidth1, PictureHeight1, eScaleModeConstants.vbPixels)
                         pictureWidthRel = PictureHeight1 / PictureWidth1
                         pictureHeightRel = PictureWidth1 / PictureHeight1
                         ' Cleared so an unknown keyword leaves no size until the size form
@@ -163,7 +163,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     End If
                 End If
                 If convert Then
-                    SelectPictureSizeForm.OpenForPath(PicturePath, pictureWidthOnPage, pictureHeightOnPage, pictureWidth, pictureHeight, eScaleModeConstants.smPixels)
+                    SelectPictureSizeForm.OpenForPath(PicturePath, pictureWidthOnPage, pictureHeightOnPage, pictureWidth, pictureHeight, eScaleModeConstants.vbPixels)
                 End If
                 ' If either size is zero, no picture is added.
                 If pictureWidth <> 0 And pictureHeight <> 0 Then

@@ -104,19 +104,19 @@ Partial Public Class SRBLDocumentFromTemplateCreation
             'we need to return the object referred to by this qualifier
             If lastqualifier = "current user" Then
 
-                newmatch.table = eTables.tblAddressbook
+                newmatch.table = eTables.eContactTable
                 ' The login name is mapped to its address book key, and that contact becomes the
                 ' object for this qualifier.
                 newmatch.obj = New SRBLAddressBook().GetContactInfo((New SRBLUserSecurity()).GetUserClass(userloginname).ABookUniqueCode_FK)
                 matchcol.Add(newmatch)
 
             ElseIf lastqualifier = "company" Then
-                newmatch.table = eTables.tblCompanyInfo
+                newmatch.table = eTables.eCompanyInfoTable
                 newmatch.obj = (New SRBLCompanyInfo).GetCompanyInfo()
                 matchcol.Add(newmatch)
 
             ElseIf lastqualifier = "email recipient" Then
-                newmatch.table = eTables.tblAddressbook
+                newmatch.table = eTables.eContactTable
                 ' CInt throws OverflowException for a Long above Integer.MaxValue. The optional
                 ' default of 0 is passed on unchanged when no recipient is supplied.
                 newmatch.obj = New SRBLAddressBook().GetContactInfo(CInt(emailrecipientcontactuc))
@@ -126,14 +126,14 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose a deal from the list on the property. Regardless, qualifier for entire
                 '    set must be property.
                 If TypeOf thismatch.obj Is clsProperty Then
-                    newmatch.table = eTables.tblDealFinancing
+                    newmatch.table = eTables.eDealFinancingTable
                     deal = New SRBLDeal
                     ' Lists only the deals whose PropertyUC_FK equals the parent property's key.
                     ' Hidden_UC is the base deal key that ChooseUC returns.
                     sqlstring = deal.GetDealsForUserSQL(FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
                                 ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
                                 "Hidden_UC", "Name", "", "D.DealName", "D.DealName", "D.FileNumber AS [File Number]", False, "", "PropertyUC_FK = " & CType(thismatch.obj, clsProperty).PropertyUC, _
-                                eDealTypes.AllDeals, False)
+                                eDealTypes.eAllDeals, False)
                     tempstring = Me.ChooseUC(sqlstring, "Choose Deal (Qualifier: " & StrConv(topqualifier, VbStrConv.ProperCase) & ")")
                     ' An empty result aborts this qualifier. A zero result means the list had
                     ' nothing to choose, and the user may go on with a blank object instead.
@@ -157,17 +157,17 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         ' DealType_FK holds a string, so the enum values are compared as strings.
                         ' A deal of any other type adds nothing, and status stays True.
                         Select Case CType(newmatch.obj, clsDeal).DealType_FK
-                            Case CStr(eDealTypes.FinancingDeal)
+                            Case CStr(eDealTypes.eFinancingDeal)
                                 resultstring = GetDataFromSql("SELECT DealFinancingUC FROM tblDealFinancing WHERE DealFinancingDealUC_FK=" & resultstring)
                                 ' The qualifier passed drops the word "deal", so "deal" gives ""
                                 ' and "deal 2" gives " 2".
-                                Call AddBaseObjectToMatchCollection(matchcol, eTables.tblDealFinancing, CLng(resultstring), Replace(lastqualifier, "deal", ""))
-                            Case CStr(eDealTypes.BrokerageDeal)
+                                Call AddBaseObjectToMatchCollection(matchcol, eTables.eDealFinancingTable, CLng(resultstring), Replace(lastqualifier, "deal", ""))
+                            Case CStr(eDealTypes.eBrokerageDeal)
                                 resultstring = GetDataFromSql("SELECT DealBrokerageUC FROM tblDealBrokerage WHERE DealBrokerageDealUC_FK=" & resultstring)
-                                Call AddBaseObjectToMatchCollection(matchcol, eTables.tblDealBrokerage, CLng(resultstring), Replace(lastqualifier, "deal", ""))
-                            Case CStr(eDealTypes.LeasingDeal)
+                                Call AddBaseObjectToMatchCollection(matchcol, eTables.eDealBrokerageTable, CLng(resultstring), Replace(lastqualifier, "deal", ""))
+                            Case CStr(eDealTypes.eLeasingDeal)
                                 resultstring = GetDataFromSql("SELECT DealLeasingUC FROM tblDealLeasing WHERE DealLeasingDealUC_FK=" & resultstring)
-                                Call AddBaseObjectToMatchCollection(matchcol, eTables.tblDealLeasing, CLng(resultstring), Replace(lastqualifier, "deal", ""))
+                                Call AddBaseObjectToMatchCollection(matchcol, eTables.eDealLeasingTable, CLng(resultstring), Replace(lastqualifier, "deal", ""))
                         End Select
 
                     End If
@@ -178,7 +178,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 '    Qualifiers for entire set must be property and financing deal. Delete financing
                 '    from context qualifier for the property level match.
                 If TypeOf thismatch.obj Is clsProperty Then
-                    newmatch.table = eTables.tblDealFinancing
+                    newmatch.table = eTables.eDealFinancingTable
                     financingdeal = New SRBLDeal
                     ' Here Hidden_UC is the financing record key and Hidden_DealUC is the base
                     ' deal key. ChooseUC's result is used as the financing key.
@@ -190,7 +190,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                 "LEFT JOIN tblLoanTypes LT ON DF.DealFinancingLoanTypeUC_FK=LT.LoanTypeUC " _
                                 & "LEFT JOIN tblStatus S ON DealFinancingStatusUC_FK=S.StatusUC", _
                                 "DealFinancingPropertyUC_FK=" & CType(thismatch.obj, clsProperty).PropertyUC, _
-                                eDealTypes.FinancingDeal, False)
+                                eDealTypes.eFinancingDeal, False)
 
                     tempstring = Me.ChooseUC(sqlstring, "Choose Financing Deal (Qualifier: " & StrConv(topqualifier, VbStrConv.ProperCase) & ")")
                     If tempstring = "" Then
@@ -211,7 +211,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         resultstring = CType(newmatch.obj, clsDealFinancing).DealUC
                         'also reset the property level data
                         newmatch = New SRBLImportExportBase.clsQualifierMatch
-                        newmatch.table = eTables.tblProperty
+                        newmatch.table = eTables.ePropertyTable
                         ' Registers the base clsDeal under topqualifier with every "financing"
                         ' removed, using table tblProperty. Because of the cache check above, a
                         ' later field code with that qualifier reuses this deal and does not
@@ -227,7 +227,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 '    Qualifiers for entire set must be property and brokerage deal. Delete brokerage
                 '    from context qualifier for the property level match.
                 If TypeOf thismatch.obj Is clsProperty Then
-                    newmatch.table = eTables.tblDealBrokerage
+                    newmatch.table = eTables.eDealBrokerageTable
                     brokeragedeal = New SRBLDeal
                     sqlstring = brokeragedeal.GetDealsForUserSQL(FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
                                 ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
@@ -236,7 +236,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                 False, _
                                 "LEFT JOIN tblStatus S ON DB.DealBrokerageStatusUC_FK=S.StatusUC", _
                                 "DealBrokeragePropertyUC_FK = " & CType(thismatch.obj, clsProperty).PropertyUC, _
-                                eDealTypes.BrokerageDeal, False)
+                                eDealTypes.eBrokerageDeal, False)
                     tempstring = Me.ChooseUC(sqlstring, "Choose Brokerage Deal (Qualifier: " & StrConv(topqualifier, VbStrConv.ProperCase) & ")")
                     If tempstring = "" Then
                         status = False
@@ -255,7 +255,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         resultstring = CType(newmatch.obj, clsDealBrokerage).DealUC
                         'also reset the property level data
                         newmatch = New SRBLImportExportBase.clsQualifierMatch
-                        newmatch.table = eTables.tblProperty
+                        newmatch.table = eTables.ePropertyTable
                         ' Same pairing as for financing: the base deal is cached under
                         ' topqualifier with "brokerage" removed.
                         newmatch.qualifier = Trim(Replace(topqualifier, "brokerage", ""))
@@ -269,7 +269,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 '    Qualifiers for entire set must be property and leasing deal. Delete leasing
                 '    from context qualifier for the property level match.
                 If TypeOf thismatch.obj Is clsProperty Then
-                    newmatch.table = eTables.tblDealLeasing
+                    newmatch.table = eTables.eDealLeasingTable
                     leasingdeal = New SRBLDeal
                     sqlstring = leasingdeal.GetDealsForUserSQL(FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
                                 ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
@@ -278,7 +278,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                 False, _
                                 "LEFT JOIN tblStatus S ON DL.DealLeasingStatusUC_FK=S.StatusUC", _
                                 "DealLeasingPropertyUC_FK=" & CType(thismatch.obj, clsProperty).PropertyUC, _
-                                eDealTypes.LeasingDeal, False)
+                                eDealTypes.eLeasingDeal, False)
                     tempstring = Me.ChooseUC(sqlstring, "Choose Leasing Deal (Qualifier: " & StrConv(topqualifier, VbStrConv.ProperCase) & ")")
                     If tempstring = "" Then
                         status = False
@@ -297,7 +297,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         resultstring = CType(newmatch.obj, clsDealLeasing).DealUC
                         'also reset the property level data
                         newmatch = New SRBLImportExportBase.clsQualifierMatch
-                        newmatch.table = eTables.tblProperty
+                        newmatch.table = eTables.ePropertyTable
                         ' Same pairing as for financing: the base deal is cached under
                         ' topqualifier with "leasing" removed.
                         newmatch.qualifier = Trim(Replace(topqualifier, "leasing", ""))
@@ -310,7 +310,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose a bank deal quote from the list of bank deal quotes on the deal
                 '    Qualifier must be a deal
                 If TypeOf thismatch.obj Is clsDealFinancing Then
-                    newmatch.table = eTables.tblDealFinancingQuote
+                    newmatch.table = eTables.eQuoteTable
                     resultstring = CType(thismatch.obj, clsDealFinancing).DealFinancingUC
                     ' A zero or empty financing key means the deal has no saved row, so there are
                     ' no quote rows to list.
@@ -356,14 +356,14 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 If TypeOf thismatch.obj Is clsDealBrokerageBid Then
                     tempstring = CType(thismatch.obj, clsDealBrokerageBid).DealBrokerageBidBidderUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "bid*" Then
                 'we need to choose a bid from the list of bids on the deal
                 '    Qualifier must be a deal
                 If TypeOf thismatch.obj Is clsDealBrokerage Then
-                    newmatch.table = eTables.tblDealBrokerageBid
+                    newmatch.table = eTables.eBidTable
                     resultstring = CType(thismatch.obj, clsDealBrokerage).DealBrokerageUC
                     ' A zero or empty brokerage key means no saved row and so no bids. A blank bid
                     ' is cached without asking.
@@ -403,7 +403,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose an offer from the list of offers on the deal
                 '    Qualifier must be a deal
                 If TypeOf thismatch.obj Is clsDealLeasing Then
-                    newmatch.table = eTables.tblDealLeasingOffer
+                    newmatch.table = eTables.eLeaseTable
                     resultstring = CType(thismatch.obj, clsDealLeasing).DealLeasingUC
                     ' A zero or empty leasing key means no saved row and so no offers. A blank
                     ' offer is cached without asking.
@@ -449,7 +449,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose the chosen quote on the deal if one is there, or if the chosen quote is 0, choose a quote from the list
                 '    of bank deal quotes on the deal
                 If TypeOf thismatch.obj Is clsDealFinancing Then
-                    newmatch.table = eTables.tblDealFinancingQuote
+                    newmatch.table = eTables.eQuoteTable
                     ' Appending "" turns a Nothing key into "", and Val("") is 0, so an unsaved
                     ' deal gives a blank quote.
                     If Val(CType(thismatch.obj, clsDealFinancing).DealFinancingUC & "") = 0 Then
@@ -537,7 +537,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose the chosen brokerage bid on the deal if one is there, or if the chosen bid is 0, choose a bid from the list
                 '    of bids on the deal
                 If TypeOf thismatch.obj Is clsDealBrokerage Then
-                    newmatch.table = eTables.tblDealBrokerageBid
+                    newmatch.table = eTables.eBidTable
                     ' A zero or empty brokerage key means no saved row and so no bids. A blank bid
                     ' is cached without asking.
                     If Val(CType(thismatch.obj, clsDealBrokerage).DealBrokerageUC & "") = 0 Then
@@ -619,7 +619,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'we need to choose the chosen offer on the deal if one is there, or if the chosen offer is 0, choose an offer from the list
                 '    of offers on the deal
                 If TypeOf thismatch.obj Is clsDealLeasing Then
-                    newmatch.table = eTables.tblDealLeasingOffer
+                    newmatch.table = eTables.eLeaseTable
                     ' A zero or empty leasing key means no saved row and so no offers. A blank
                     ' offer is cached without asking.
                     If Val(CType(thismatch.obj, clsDealLeasing).DealLeasingUC & "") = 0 Then
@@ -708,35 +708,35 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     ' The contact is taken from the property's stored key, not chosen from a list.
                     tempstring = CType(thismatch.obj, clsProperty).PropertyMainContactABookUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "owning entity" Then
                 If TypeOf thismatch.obj Is clsProperty Then
                     tempstring = CType(thismatch.obj, clsProperty).PropertyOwningEntityABookUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "bank" Then
                 If TypeOf thismatch.obj Is clsDealFinancingQuote Then
                     tempstring = CType(thismatch.obj, clsDealFinancingQuote).DealFinancingQuoteBankUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "banker" Then
                 If TypeOf thismatch.obj Is clsDealFinancingQuote Then
                     tempstring = CType(thismatch.obj, clsDealFinancingQuote).DealFinancingQuoteBankerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "cobroker" Then
                 If TypeOf thismatch.obj Is clsDealLeasingOffer Then
                     tempstring = CType(thismatch.obj, clsDealLeasingOffer).DealLeasingOfferCoBrokerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "tenant" Then
@@ -744,7 +744,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     ' On a leasing offer, tenant reads the OnBehalfOf key.
                     tempstring = CType(thismatch.obj, clsDealLeasingOffer).DealLeasingOfferOnBehalfOfUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "landlord" Then
@@ -752,30 +752,30 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     ' On a leasing offer, landlord reads the Owner key.
                     tempstring = CType(thismatch.obj, clsDealLeasingOffer).DealLeasingOfferOwnerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier = "broker" Then
                 If TypeOf thismatch.obj Is clsDealFinancingQuote Then
                     tempstring = CType(thismatch.obj, clsDealFinancingQuote).DealFinancingQuoteBrokerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 ElseIf TypeOf thismatch.obj Is clsDealBrokerageBid Then
                     tempstring = CType(thismatch.obj, clsDealBrokerageBid).DealBrokerageBidBrokerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 ElseIf TypeOf thismatch.obj Is clsDealLeasingOffer Then
                     tempstring = CType(thismatch.obj, clsDealLeasingOffer).DealLeasingOfferBrokerUC_FK
                     newmatch.obj = GetTheContactOrBlankObject(tempstring)
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "contact*" Then
                 '    We need to choose a contact from the list of contacts on the property. 
                 If TypeOf thismatch.obj Is clsProperty Then
-                    newmatch.table = eTables.tblAddressbook
+                    newmatch.table = eTables.eContactTable
                     ' Builds a comma list of the property's related contact keys. Keys 12 and 40
                     ' give "12,40". resultstring starts as Nothing here, which compares equal to
                     ' "".
@@ -824,7 +824,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     Else
                         newmatch.obj = CType(thismatch.obj, clsAddressBook).GetLocationData(i)
                     End If
-                    newmatch.table = eTables.tblAdressBookLocation
+                    newmatch.table = eTables.eABookLocationTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "other address*" Then
@@ -838,7 +838,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     Else
                         newmatch.obj = CType(thismatch.obj, clsAddressBook).GetLocationData(i)
                     End If
-                    newmatch.table = eTables.tblAdressBookLocation
+                    newmatch.table = eTables.eABookLocationTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "business address*" Then
@@ -853,7 +853,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     Else
                         newmatch.obj = CType(thismatch.obj, clsAddressBook).GetLocationData(i)
                     End If
-                    newmatch.table = eTables.tblAdressBookLocation
+                    newmatch.table = eTables.eABookLocationTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "home address*" Then
@@ -867,7 +867,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     Else
                         newmatch.obj = CType(thismatch.obj, clsAddressBook).GetLocationData(i)
                     End If
-                    newmatch.table = eTables.tblAdressBookLocation
+                    newmatch.table = eTables.eABookLocationTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "entry type*" Then
@@ -885,23 +885,23 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         CType(newmatch.obj, clsAddressBookEntryType).UniqueCode = strarr2(i - 1)
                         CType(newmatch.obj, clsAddressBookEntryType).Description = ie.GetLookupValue(SRBLImportExportBase.eLogicalLookupTables.etblABookEntryType, strarr2(i - 1))
                     End If
-                    newmatch.table = eTables.tblAdressBookEntryType
+                    newmatch.table = eTables.eABookEntryTypeTable
                     matchcol.Add(newmatch)
                 End If
             ElseIf lastqualifier Like "commission*" Then
                 'handle commission by getting from database, not from object
-                newmatch.table = eTables.tblCommissions
+                newmatch.table = eTables.eCommissionsTable
                 ' These three tests read the first entry in matchcol, not the parent match. Only
                 ' when that entry is none of quote, bid or offer is the parent checked for a deal,
                 ' which gets summary commissions. matchcol must already hold an entry here.
                 If TypeOf matchcol.Item(0).obj Is clsDealFinancingQuote Then
                     ' CInt narrows the record key and throws OverflowException above
                     ' Integer.MaxValue.
-                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.tblDealFinancingQuote, CInt(CType(matchcol(0).obj, clsDealFinancingQuote).DealFinancingQuoteUC))
+                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.eQuoteTable, CInt(CType(matchcol(0).obj, clsDealFinancingQuote).DealFinancingQuoteUC))
                 ElseIf TypeOf matchcol.Item(0).obj Is clsDealBrokerageBid Then
-                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.tblDealBrokerageBid, CInt(CType(matchcol(0).obj, clsDealBrokerageBid).DealBrokerageBidUC))
+                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.eBidTable, CInt(CType(matchcol(0).obj, clsDealBrokerageBid).DealBrokerageBidUC))
                 ElseIf TypeOf matchcol.Item(0).obj Is clsDealLeasingOffer Then
-                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.tblDealLeasingOffer, CInt(CType(matchcol(0).obj, clsDealLeasingOffer).DealLeasingOfferUC))
+                    newmatch.obj = (New SRBLCommissions).GetCommissions(eTables.eLeaseTable, CInt(CType(matchcol(0).obj, clsDealLeasingOffer).DealLeasingOfferUC))
                 ElseIf TypeOf thismatch.obj Is clsDeal Then
                     newmatch.obj = (New SRBLCommissions).GetSummaryCommissionsForDeal(thismatch.obj)
                 Else

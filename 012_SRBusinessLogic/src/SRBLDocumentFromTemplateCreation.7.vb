@@ -56,32 +56,32 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         match.qualifier = trailer
         match.table = tableuc
         Select Case tableuc
-            Case eTables.Contact
+            Case eTables.eContactTable
                 Dim bl As New SRBLAddressBook
                 match.obj = bl.GetContactInfo(CInt(recorduc))
-            Case eTables.Property
+            Case eTables.ePropertyTable
                 Dim bl As New SRBLProperty
                 match.obj = bl.GetProperty(CLng(recorduc))
-            Case eTables.Deal
+            Case eTables.eDealTable
                 Dim bl As New SRBLDeal
                 match.obj = bl.GetDeal(CLng(recorduc))
                 'recursive - add all the ancestors
                 uc = CLng(DirectCast(match.obj, clsDeal).DealUC)
                 Dim type As String = DirectCast(match.obj, clsDeal).DealType_FK
-                If type = CStr(ZallaLix.clsDeal.eDealTypeFK.Finance) Then
+                If type = CStr(eDealTypes.eFinancingDeal) Then
                     uc = GetDataFromSql("SELECT DealFinancingUC FROM tblDealFinancing WHERE DealFinancingDealUC_FK=" & CStr(uc))
-                    AddBaseObjectToMatchCollection(matchcol, eTables.DealFinancing, uc)
+                    AddBaseObjectToMatchCollection(matchcol, eTables.eDealFinancingTable, uc)
                     Return
-                ElseIf type = CStr(ZallaLix.clsDeal.eDealTypeFK.Brokerage) Then
+                ElseIf type = CStr(eDealTypes.eBrokerageDeal) Then
                     uc = GetDataFromSql("SELECT DealBrokerageUC FROM tblDealBrokerage WHERE DealBrokerageDealUC_FK=" & CStr(uc))
-                    AddBaseObjectToMatchCollection(matchcol, eTables.DealBrokerage, uc)
+                    AddBaseObjectToMatchCollection(matchcol, eTables.eDealBrokerageTable, uc)
                     Return
-                ElseIf type = CStr(ZallaLix.clsDeal.eDealTypeFK.Leasing) Then
+                ElseIf type = CStr(eDealTypes.eLeasingDeal) Then
                     uc = GetDataFromSql("SELECT DealLeasingUC FROM tblDealLeasing WHERE DealLeasingDealUC_FK=" & CStr(uc))
-                    AddBaseObjectToMatchCollection(matchcol, eTables.DealLeasing, uc)
+                    AddBaseObjectToMatchCollection(matchcol, eTables.eDealLeasingTable, uc)
                     Return
                 End If
-            Case eTables.DealFinancing
+            Case eTables.eDealFinancingTable
                 Dim bl As New SRBLDealFinancing
                 match.obj = bl.GetDealFinancing(CLng(recorduc))
                 match.qualifier = "financing deal" & trailer
@@ -89,7 +89,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'recursive
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealFinancing).DealFinancingDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
@@ -97,9 +97,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
-            Case eTables.DealBrokerage
+            Case eTables.eDealBrokerageTable
                 Dim bl As New SRBLDealBrokerage()
                 match.obj = bl.GetDealBrokerage(CLng(recorduc))
                 match.qualifier = "brokerage deal" & trailer
@@ -107,7 +107,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'recursive
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealBrokerage).DealBrokerageDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
@@ -115,9 +115,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
-            Case eTables.DealLeasing
+            Case eTables.eDealLeasingTable
                 Dim bl As New SRBLDealLeasing()
                 match.obj = bl.GetDealLeasing(CLng(recorduc))
                 match.qualifier = "leasing deal" & trailer
@@ -125,7 +125,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'recursive
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealLeasing).DealLeasingDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
@@ -133,9 +133,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
-            Case eTables.DealFinancingQuote
+            Case eTables.eQuoteTable
                 Dim bl As New SRBLDealFinancingQuote()
                 match.obj = bl.GetDealFinancingQuote(CLng(recorduc))
                 match.qualifier = "financing deal - quote" & trailer
@@ -143,21 +143,21 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealFinancingQuote).DealFinancingQuoteDealFinancingUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLDealFinancing().GetDealFinancing(uc)
-                match.table = FenriLio.Enums.eTables.DealFinancing
+                match.table = FenriLio.Enums.eTables.eDealFinancingTable
                 match.qualifier = "financing deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealFinancing).DealFinancingDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
-            Case eTables.DealBrokerageBid
+            Case eTables.eBidTable
                 Dim bl As New SRBLDealBrokerageBid()
                 match.obj = bl.GetDealBrokerageBid(CLng(recorduc))
                 match.qualifier = "brokerage deal - bid" & trailer
@@ -165,21 +165,21 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealBrokerageBid).DealBrokerageBidDealBrokerageUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLDealBrokerage().GetDealBrokerage(uc)
-                match.table = FenriLio.Enums.eTables.DealBrokerage
+                match.table = FenriLio.Enums.eTables.eDealBrokerageTable
                 match.qualifier = "brokerage deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealBrokerage).DealBrokerageDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
-            Case eTables.DealLeasingOffer
+            Case eTables.eLeaseTable
                 Dim bl As New SRBLDealLeasingOffer()
                 match.obj = bl.GetDealLeasingOffer(CLng(recorduc))
                 match.qualifier = "leasing deal - offer" & trailer
@@ -187,19 +187,19 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealLeasingOffer).DealLeasingOfferDealLeasingUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLDealLeasing().GetDealLeasing(uc)
-                match.table = FenriLio.Enums.eTables.DealLeasing
+                match.table = FenriLio.Enums.eTables.eDealLeasingTable
                 match.qualifier = "leasing deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDealLeasing).DealLeasingDealUC_FK)
                 match = New clsQualifierMatch
-                match.table = FenriLio.Enums.eTables.Deal
+                match.table = FenriLio.Enums.eTables.eDealTable
                 match.obj = New SRBLDeal().GetDeal(uc)
                 match.qualifier = "deal" & trailer
                 matchcol.Add(match)
                 uc = CLng(DirectCast(match.obj, ZallaLix.clsDeal).PropertyUC_FK)
                 match = New clsQualifierMatch
                 match.obj = New SRBLProperty().GetProperty(uc)
-                match.table = FenriLio.Enums.eTables.Property
+                match.table = FenriLio.Enums.eTables.ePropertyTable
                 match.qualifier = trailer
         End Select
         matchcol.Add(match)

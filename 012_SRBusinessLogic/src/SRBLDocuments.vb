@@ -141,15 +141,15 @@ Public Class SRBLDocuments
         wherenew += IIf(wherenew = "", "", " AND ") & "DocumentDeleted = 0"
         If DocumentType <> 0 Then wherenew += IIf(wherenew = "", "", " AND ") & "Doc.DocumentType = " & DocumentType
         Select Case DocumentTableUC_FK
-            Case eTables.Any, eTables.Contacts
+            Case eTables.eAll, eTables.eContactTable
                 sql &= " LEFT JOIN (SELECT tblAddressBook.* FROM tblAddressBook LEFT JOIN tblABookRelatedTeam ON tblAddressBook.ABookUniqueCode=tblABookRelatedTeam.ABookUniqueCode_FK WHERE '" & useridabookuc & "'='0' OR tblABookRelatedTeam.TeamUC_FK IN(SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & useridabookuc & "', ','))) AB ON Doc.DocumentTableUC_FK=1 AND AB.ABookUniqueCode=Doc.DocumentRecordUC_FK" & _
                     " LEFT JOIN tblABookRelatedUsers ABRU ON AB.ABookUniqueCode=ABRU.ABookUC_FK"
                 documentrestricted1 += IIf(documentrestricted1 = "", "", " OR ") & "( Doc.DocumentTableUC_FK=1 AND (ABRU.UserID_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & UserIDs & "', ',')) OR  ISNULL('" & UserIDs & "','')='' OR AB.ABookIsPrivate = 0 OR " & IIf(HasContactRight, "1", "0") & "=1))"
         End Select
         Select Case DocumentTableUC_FK
-            Case eTables.Properties, eTables.Any, eTables.Deals, eTables.BrokerageBids, eTables.FinancingQuotes, eTables.LeasingOffers
+            Case eTables.ePropertyTable, eTables.eAll, eTables.eDealTable, eTables.eBidTable, eTables.eQuoteTable, eTables.eLeaseTable
                 Dim tables As String
-                If IncludeQuoteOfferBidDocsBelowTransacts = False And DocumentTableUC_FK = FenriLio.Enums.eTables.Deals Then
+                If IncludeQuoteOfferBidDocsBelowTransacts = False And DocumentTableUC_FK = FenriLio.Enums.eTables.eDealTable Then
                     tables = "3"
                 Else
                     tables = "3,10,11,12"
@@ -177,16 +177,16 @@ Public Class SRBLDocuments
         End Select
 
         Select Case DocumentTableUC_FK
-            Case eTables.Any
+            Case eTables.eAll
                 wherenew = FenriLio.Functions.SQLFormat.AddToWhere(wherenew, "NOT Case Doc.DocumentTableUC_FK WHEN 0 THEN 0 WHEN 1 THEN AB.ABookUniqueCode WHEN 2 THEN P.PropertyUC WHEN 3 THEN D.DealUC WHEN 10 THEN DFQ.DealFinancingQuoteUC WHEN 11 THEN DBB.DealBrokerageBidUC WHEN 12 THEN DLO.DealLeasingOfferUC ELSE NULL END IS NULL AND ISNULL(P.PropertyDeleted,0)=0 AND ISNULL(AB.ABookDeleted,0)=0 AND ISNULL(D.Deleted,0)=0 " & _
-                "AND ISNULL(DFQ.DealFinancingQuoteDeleted,0)=0 AND ISNULL(DBB.DealBrokerageBidDeleted,0)=0 AND ISNULL(DLO.DealLeasingOfferDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.None)
+                "AND ISNULL(DFQ.DealFinancingQuoteDeleted,0)=0 AND ISNULL(DBB.DealBrokerageBidDeleted,0)=0 AND ISNULL(DLO.DealLeasingOfferDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
                 documentrestricted1 += IIf(documentrestricted1 = "", "", " OR ") & "(Doc.DocumentTableUC_FK=0 AND (Doc.DocumentWhoEnteredUserLogin_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & UserIDs & "', ',')) OR ISNULL('" & UserIDs & "','')=''))"
-            Case eTables.Contacts
-                wherenew = FenriLio.Functions.SQLFormat.AddToWhere(wherenew, "NOT DocumentTableUC_FK=AB.ABookUniqueCode AND ISNULL(AB.ABookDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.None)
+            Case eTables.eContactTable
+                wherenew = FenriLio.Functions.SQLFormat.AddToWhere(wherenew, "NOT DocumentTableUC_FK=AB.ABookUniqueCode AND ISNULL(AB.ABookDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
                 wherenew += " AND (" & DocumentRecordUC_FK & "=0 OR " & DocumentRecordUC_FK & "=AB.ABookUniqueCode)"
-            Case eTables.Properties, eTables.Deals, eTables.BrokerageBids, eTables.FinancingQuotes, eTables.LeasingOffers
+            Case eTables.ePropertyTable, eTables.eDealTable, eTables.eBidTable, eTables.eQuoteTable, eTables.eLeaseTable
                 wherenew = FenriLio.Functions.SQLFormat.AddToWhere(wherenew, "NOT Case Doc.DocumentTableUC_FK WHEN 0 THEN 0 WHEN 2 THEN P.PropertyUC WHEN 3 THEN D.DealUC WHEN 10 THEN DFQ.DealFinancingQuoteUC WHEN 11 THEN DBB.DealBrokerageBidUC WHEN 12 THEN DLO.DealLeasingOfferUC ELSE NULL END IS NULL AND (" & DocumentRecordUC_FK & "=0 OR " & DocumentRecordUC_FK & "=CASE " & DocumentTableUC_FK & " WHEN 2 THEN P.PropertyUC WHEN 3 THEN D.DealUC WHEN 10 THEN DFQ.DealFinancingQuoteUC WHEN 11 THEN DBB.DealBrokerageBidUC WHEN 12 THEN DLO.DealLeasingOfferUC ELSE 0 END) AND ISNULL(P.PropertyDeleted,0)=0 AND ISNULL(D.Deleted,0)=0 " & _
-                "AND ISNULL(DFQ.DealFinancingQuoteDeleted,0)=0 AND ISNULL(DBB.DealBrokerageBidDeleted,0)=0 AND ISNULL(DLO.DealLeasingOfferDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.None)
+                "AND ISNULL(DFQ.DealFinancingQuoteDeleted,0)=0 AND ISNULL(DBB.DealBrokerageBidDeleted,0)=0 AND ISNULL(DLO.DealLeasingOfferDeleted,0)=0", FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
         End Select
 
         wherenew = "WHERE " & wherenew & " AND (" & documentrestricted1 & ")"

@@ -89,7 +89,7 @@ Partial Public Class SRBLExcel
         ib.ImportBatchQuickAddSetting = quickaddsetting
         ib.ImportBatchSourceFileName = targetfilename
         ' Address book imports done as leads are recorded under the lead table.
-        ib.ImportBatchTableUC_FK = IIf(t = FenriLio.Enums.eTables.eAddressBook, IIf(ImportAsLeads = True, FenriLio.Enums.eTables.eLead, t), t)
+        ib.ImportBatchTableUC_FK = IIf(t = FenriLio.Enums.eTables.eContactTable, IIf(ImportAsLeads = True, FenriLio.Enums.eTables.eLeadsTable, t), t)
         ib.ImportBatchImportDateTime = Format(Date.Now, "M/d/yyyy h:mm:ss tt")
         ib.ImportBatchImportUserLogin_FK = userloginname
         ib.ImportBatchExcelImportMapUC_FK = mapuc
@@ -132,7 +132,7 @@ Partial Public Class SRBLExcel
 
         'Do start with whatever the table type is
         Select Case t
-            Case FenriLio.Enums.eTables.eAddressBook
+            Case FenriLio.Enums.eTables.eContactTable
                 abbl = New SRBLAddressBook
 
                 RaiseEvent InitializedProcess(NumRows - (loopstart - 1), IIf(ImportAsLeads, "Importing Leads...", "Importing Contacts..."))
@@ -179,7 +179,7 @@ Partial Public Class SRBLExcel
                                 Case eUnmappedFieldsSetting.eImportToNotes
                                     ac.Notes = ac.Notes & IIf(ac.Notes = "", "", vbCrLf) & dbcolname & ": " & paramvalue
                                 Case eUnmappedFieldsSetting.eImportAsCustomFields
-                                    ie.FillCustomAttributeValue(FenriLio.Enums.eTables.eAddressBook, ac.CustomAttributeCollection, dbcolname, paramvalue)
+                                    ie.FillCustomAttributeValue(FenriLio.Enums.eTables.eContactTable, ac.CustomAttributeCollection, dbcolname, paramvalue)
                                 Case eUnmappedFieldsSetting.eDoNotImport
                             End Select
                         Else
@@ -283,7 +283,7 @@ skipthis:
                     If CancelProcess Then Exit For
 
                 Next
-            Case FenriLio.Enums.eTables.eProperty
+            Case FenriLio.Enums.eTables.ePropertyTable
                 Dim pbl As SRBLProperty = New SRBLProperty
                 Dim prop As clsProperty
                 Dim maincontact As clsAddressBook
@@ -338,7 +338,7 @@ skipthis:
                                 Case eUnmappedFieldsSetting.eImportToNotes
                                     prop.PropertyComments = prop.PropertyComments & IIf(prop.PropertyComments = "", "", vbCrLf) & dbcolname & ": " & paramvalue
                                 Case eUnmappedFieldsSetting.eImportAsCustomFields
-                                    ie.FillCustomAttributeValue(FenriLio.Enums.eTables.eProperty, prop.CustomAttributeCollection, dbcolname, paramvalue)
+                                    ie.FillCustomAttributeValue(FenriLio.Enums.eTables.ePropertyTable, prop.CustomAttributeCollection, dbcolname, paramvalue)
                                 Case eUnmappedFieldsSetting.eDoNotImport
 
                             End Select
@@ -437,7 +437,7 @@ skipthis2:
                                             owningentity.IsPrivate = ImportContactPrivate
                                             owningentity.OwnerID = contactowner
                                             'When we import owning entities, to make life easier on the user, assign the entity as an AGENT too becuz it should be one
-                                            Dim defaultrelatedtypeforthistype As String = SRBusinessLogic.[Global].Functions.Misc.GetDefaultEntryTypeUCOnClassType(FenriLio.Enums.eABookClassTypes.eAgent)
+                                            Dim defaultrelatedtypeforthistype As String = SRBusinessLogic.[Global].Functions.Misc.GetDefaultEntryTypeUCOnClassType(FenriLio.Enums.eABookClassTypes.eSalesperson)
                                             'Don't add it if there is no default entry type set at admin>entry types
                                             If defaultrelatedtypeforthistype <> "" Then
                                                 owningentity.RelatedEntryTypes = owningentity.RelatedEntryTypes & IIf(owningentity.RelatedEntryTypes = "", "", ",") & defaultrelatedtypeforthistype
@@ -539,7 +539,7 @@ skipthis2:
                                     prop.PropertyChildCount = "0"
                                     ' Every imported record is a plain property with no parents or
                                     ' children.
-                                    prop.PropertyTypeUC_FK = CInt(FenriLio.Enums.ePropertyTypes.eProperty) & ""
+                                    prop.PropertyTypeUC_FK = CInt(FenriLio.Enums.ePropertyTypes.eBuilding) & ""
                                     prop.PropertyDateTimeEntered = Format(Date.Now, "M/d/yyyy h:mm:ss tt")
                                     prop.PropertyWhoEnteredUserLogin_FK = userloginname
                                     prop.PropertyImportBatchUC_FK = ib.ImportBatchUC
@@ -567,7 +567,7 @@ skipthis2:
                                     If holdpropertycomments <> "" Then
                                         'STICK THE NOTES INTO THE OTHER TABLE
                                         nt = New ZallaLix.clsNotes
-                                        nt.NoteTableUC_FK = FenriLio.Enums.eTables.eProperty
+                                        nt.NoteTableUC_FK = FenriLio.Enums.eTables.ePropertyTable
                                         nt.NoteRecordUC_FK = prop.PropertyUC
                                         nt.NoteWhoEnteredUserLogin_FK = prop.PropertyWhoEnteredUserLogin_FK
                                         nt.NoteDateTimeEntered = prop.PropertyDateTimeEntered
@@ -790,7 +790,7 @@ skipthis2:
                             If CDbl(strcompare) = -1 Then
                                 ' An unknown tenant name is quick-added as an individual contact,
                                 ' and the returned value is stored in its place.
-                                paramvalue = SRBusinessLogic.[Global].Functions.Misc.QuickAddContact(userloginname, usercontactuc, idsforallcontactlists, ts, teamucs, paramvalue, FenriLio.Enums.eABookClassTypes.eContact, FenriLio.Enums.eABookEntityTypes.eIndividual)
+                                paramvalue = SRBusinessLogic.[Global].Functions.Misc.QuickAddContact(userloginname, usercontactuc, idsforallcontactlists, ts, teamucs, paramvalue, FenriLio.Enums.eABookClassTypes.eMiscellaneous, FenriLio.Enums.eABookEntityTypes.eIndividual)
                                 'Show in the grid that a tenant quick add was forced
                                 DidTenantQuickAdd = True
                             Else

@@ -39,7 +39,7 @@ Partial Public Class SRBLImportExportBase
                 valuelist += IIf(valuelist = "", "", ",") & "'P'"
             Case eLogicalLookupTables.etblABookEntryType
                 fieldlist += IIf(fieldlist = "", "", ",") & "ABookClassTypeUC_FK"
-                valuelist += IIf(valuelist = "", "", ",") & FenriLio.Enums.eABookClassTypes.eLocation
+                valuelist += IIf(valuelist = "", "", ",") & FenriLio.Enums.eABookClassTypes.eMiscellaneous
         End Select
         Return True
     End Function

@@ -24,7 +24,7 @@ Partial Public Class SRBLImportExportBase
         ' against this contact's UniqueCode, and the built-in tags below are skipped.
         If Left(srfieldname, 2) = "**" Then
             srfieldname = Right(srfieldname, Len(srfieldname) - 2)
-            tempstring = GetCustomAttributeValue(eTables.tblAddressBook, contact.UniqueCode, srfieldname)
+            tempstring = GetCustomAttributeValue(eTables.eContactTable, contact.UniqueCode, srfieldname)
             Return tempstring
         End If
         Select Case srfieldname
@@ -336,79 +336,79 @@ Partial Public Class SRBLImportExportBase
                 ' the tag is flagged invalid. Table codes not listed here leave fieldval as
                 ' Nothing with no error.
                 Select Case tablename
-                    Case eTables.tblAddressBook
+                    Case eTables.eContactTable
                         If TypeOf (obj) Is clsAddressBook Then
                             fieldval = GetContactField(CType(obj, clsAddressBook), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblProperty
+                    Case eTables.ePropertyTable
                         If TypeOf (obj) Is clsProperty Then
                             fieldval = GetPropertyField(CType(obj, clsProperty), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblDeal
+                    Case eTables.eDealTable
                         If TypeOf (obj) Is clsDeal Then
                             fieldval = GetDealField(CType(obj, clsDeal), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblDealFinancing
+                    Case eTables.eDealFinancingTable
                         If TypeOf (obj) Is clsDealFinancing Then
                             fieldval = GetDealFinancingField(CType(obj, clsDealFinancing), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblDealBrokerage
+                    Case eTables.eDealBrokerageTable
                         If TypeOf (obj) Is clsDealBrokerage Then
                             fieldval = GetDealBrokerageField(CType(obj, clsDealBrokerage), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblDealLeasing
+                    Case eTables.eDealLeasingTable
                         If TypeOf (obj) Is clsDealLeasing Then
                             fieldval = GetDealLeasingField(CType(obj, clsDealLeasing), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblFinancingQuote
+                    Case eTables.eQuoteTable
                         If TypeOf (obj) Is clsDealFinancingQuote Then
                             fieldval = GetDealFinancingQuoteField(CType(obj, clsDealFinancingQuote), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblBrokerageBid
+                    Case eTables.eBidTable
                         If TypeOf (obj) Is clsDealBrokerageBid Then
                             fieldval = GetDealBrokerageBidField(CType(obj, clsDealBrokerageBid), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblLeasingOffer
+                    Case eTables.eLeaseTable
                         If TypeOf (obj) Is clsDealLeasingOffer Then
                             fieldval = GetDealLeasingOfferField(CType(obj, clsDealLeasingOffer), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblAddressBookLocation
+                    Case eTables.eABookLocationTable
                         If TypeOf (obj) Is clsAddressBookLocation Then
                             fieldval = GetLocationField(CType(obj, clsAddressBookLocation), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblCompanyInfo
+                    Case eTables.eCompanyInfoTable
                         If TypeOf (obj) Is ZallaLix.clsCompanyInfo Then
                             fieldval = GetCompanyField(CType(obj, ZallaLix.clsCompanyInfo), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblAddressBookEntryType
+                    Case eTables.eABookEntryTypeTable
                         If TypeOf (obj) Is clsAddressBookEntryType Then
                             fieldval = GetEntryTypeField(CType(obj, clsAddressBookEntryType), srfield, errmsg)
                         Else
                             invalidcode = True
                         End If
-                    Case eTables.tblCommission
+                    Case eTables.eCommissionsTable
                         If TypeOf (obj) Is clsCommissions Then
                             fieldval = GetCommissionField(CType(obj, clsCommissions), srfield, errmsg)
                         Else

@@ -20,7 +20,7 @@ Partial Public Class SRBLImportExportBase
             ' The two-character marker is removed before lookup, so "**Color" reads the attribute
             ' "Color". A bare "**" passes an empty name.
             srfieldname = Right(srfieldname, Len(srfieldname) - 2)
-            ret = GetCustomAttributeValue(FenriLio.Enums.eTables.etblProperty, prop.PropertyUC, srfieldname)
+            ret = GetCustomAttributeValue(FenriLio.Enums.eTables.ePropertyTable, prop.PropertyUC, srfieldname)
         Else
 
             ' Get the value here
@@ -343,7 +343,7 @@ Partial Public Class SRBLImportExportBase
         If Left(srfieldname, 2) = "**" Then
             ' This runs after LCase, so "**Region" looks up "region".
             srfieldname = Right(srfieldname, Len(srfieldname) - 2)
-            ret = GetCustomAttributeValue(FenriLio.Enums.eTables.etblDeals, deal.DealUC, srfieldname)
+            ret = GetCustomAttributeValue(FenriLio.Enums.eTables.eDealTable, deal.DealUC, srfieldname)
         Else
 
             Select Case srfieldname

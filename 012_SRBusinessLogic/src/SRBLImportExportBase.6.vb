@@ -16,7 +16,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            Return GetCustomAttributeValue(eTables.etblDealFinancing, DealFinancing.DealFinancingUC, srfieldname)
+            Return GetCustomAttributeValue(eTables.eDealFinancingTable, DealFinancing.DealFinancingUC, srfieldname)
         End If
 
         ' A case that does not return falls out of the Select and the function returns Nothing. An
@@ -59,7 +59,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            Return GetCustomAttributeValue(eTables.etblDealBrokerage, DealBrokerage.DealBrokerageUC, srfieldname)
+            Return GetCustomAttributeValue(eTables.eDealBrokerageTable, DealBrokerage.DealBrokerageUC, srfieldname)
         End If
 
         Select Case srfieldname
@@ -92,7 +92,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            Return GetCustomAttributeValue(eTables.etblDealLeasing, DealLeasing.DealLeasingUC, srfieldname)
+            Return GetCustomAttributeValue(eTables.eDealLeasingTable, DealLeasing.DealLeasingUC, srfieldname)
         End If
 
         Select Case srfieldname
@@ -136,7 +136,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            GetDealFinancingQuoteField = GetCustomAttributeValue(eTables.etblDealFinancingQuote, DealFinancingQuote.DealFinancingQuoteUC, srfieldname)
+            GetDealFinancingQuoteField = GetCustomAttributeValue(eTables.eQuoteTable, DealFinancingQuote.DealFinancingQuoteUC, srfieldname)
             ' Leaving here keeps the stripped custom name from going on through the Select Case.
             ' There it would hit Case Else and set errmsg.
             Exit Function
@@ -241,7 +241,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            Return GetCustomAttributeValue(eTables.etblDealBrokerageBid, DealBrokerageBid.DealBrokerageBidUC, srfieldname)
+            Return GetCustomAttributeValue(eTables.eBidTable, DealBrokerageBid.DealBrokerageBidUC, srfieldname)
         End If
 
         Select Case srfieldname
@@ -307,7 +307,7 @@ Partial Public Class SRBLImportExportBase
         If Left$(srfieldname, 2) = "**" Then
             srfieldname = Right$(srfieldname, Len(srfieldname) - 2)
             'all other fields are customized
-            Return GetCustomAttributeValue(eTables.etblDealLeasingOffer, DealLeasingOffer.DealLeasingOfferUC, srfieldname)
+            Return GetCustomAttributeValue(eTables.eLeaseTable, DealLeasingOffer.DealLeasingOfferUC, srfieldname)
         End If
 
         Select Case srfieldname

@@ -136,11 +136,11 @@ Partial Public Class SRBLImportExportBase
     Public Shared Function GetTableName(ByVal t As eTables) As String
         Dim tblName As String
         Select Case t
-            Case eTables.etblContacts
+            Case eTables.eContactTable
                 tblName = "Contacts"
-            Case eTables.etblProperties
+            Case eTables.ePropertyTable
                 tblName = "Property"
-            Case eTables.etblDeals
+            Case eTables.eDealTable
                 tblName = "Deal"
         End Select
         Return tblName
@@ -316,7 +316,7 @@ Partial Public Class SRBLImportExportBase
             prop.PropertyFinancial.PropertyFinancialsCapRate = CalculateCapRate(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateValuePrice(prop.PropertyFinancial.PropertyFinancialsCapRate, prop.PropertyFinancial.PropertyFinancialsNOIBeforeRR)
-        calcValue = Val(Misc.GetOnlyNumbersAndDecimal(calcValue))
+        calcValue = Val(SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue))
         prop.PropertyFinancial.PropertyFinancialsPurchasePrice = Val(calcValue)
         Dim retval As String
         ' calcValue holds Val's result here, so it is never empty and a missing price still
@@ -336,14 +336,14 @@ Partial Public Class SRBLImportExportBase
             prop.PropertyFinancial.PropertyFinancialsPurchasePrice = CalculatePurchasePrice(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateCapRate(prop.PropertyFinancial.PropertyFinancialsPurchasePrice, prop.PropertyFinancial.PropertyFinancialsNOIBeforeRR)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         prop.PropertyFinancial.PropertyFinancialsCapRate = calcValue
         Return Val(calcValue)
     End Function
 
     Private Function CalculateEffectiveGrossIncome(ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateEffectiveGrossIncome(prop.PropertyFinancial.PropertyFinancialsVacancyDollars, prop.PropertyFinancial.PropertyFinancialsRentalIncome, prop.PropertyFinancial.PropertyFinancialsOtherIncome)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         prop.PropertyFinancial.PropertyFinancialsEffectiveGrossIncome = calcValue
         ' Len of Val's result is never zero, so this branch is always taken once the helper
         ' returns.
@@ -358,7 +358,7 @@ Partial Public Class SRBLImportExportBase
     ''' </summary>
     Private Function CalculateTotalExpenses(ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateTotalExpenses(prop.PropertyFinancial.PropertyFinancialsManagementExpenseDollars, prop.PropertyFinancial.PropertyFinancialsOtherExpenses, prop.PropertyFinancial.PropertyFinancialsReserveExpenses)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         prop.PropertyFinancial.PropertyFinancialsTotalExpenses = calcValue
         If Len(Val(calcValue)) > 0 Then
             Return Val(calcValue)
@@ -377,7 +377,7 @@ Partial Public Class SRBLImportExportBase
             prop.PropertyFinancial.PropertyFinancialsPurchasePrice = CalculatePurchasePrice(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateLTV(prop.PropertyFinancial.PropertyFinancialsLoanAmount, prop.PropertyFinancial.PropertyFinancialsPurchasePrice)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         prop.PropertyFinancial.PropertyFinancialsLTV = calcValue
         Return Val(calcValue)
     End Function
@@ -394,7 +394,7 @@ Partial Public Class SRBLImportExportBase
             prop.PropertyFinancial.PropertyFinancialsPurchasePrice = CalculatePurchasePrice(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateLoanAmount(prop.PropertyFinancial.PropertyFinancialsLTV, prop.PropertyFinancial.PropertyFinancialsPurchasePrice)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         prop.PropertyFinancial.PropertyFinancialsLoanAmount = calcValue
         Return Val(calcValue)
     End Function
@@ -408,7 +408,7 @@ Partial Public Class SRBLImportExportBase
             prop.PropertyFinancial.PropertyFinancialsLoanAmount = CalculateLoanAmount(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateMonthlyPandI(prop.PropertyFinancial.PropertyFinancialsInterestRate, prop.PropertyFinancial.PropertyFinancialsAmort, prop.PropertyFinancial.PropertyFinancialsLoanAmount)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatCurrency(Val(calcValue), 2)
         End If
@@ -416,7 +416,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculateAnnualPAndI(ByVal monthlyPAndI As String) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateAnnualPandI(monthlyPAndI)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatCurrency(Val(calcValue), 2)
         End If
@@ -424,7 +424,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculateDSCRBeforeRR(ByVal monthlyPAndI As String, ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateDSCRfromValues(monthlyPAndI, prop.PropertyFinancial.PropertyFinancialsNOIBeforeRR)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             ' DSCR is exported with two decimals and a percent sign appended.
             Return FormatNumber(Val(calcValue), 2) & "%"
@@ -433,7 +433,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculateDSCRAfterRR(ByVal monthlyPAndI As String, ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateDSCRfromValues(monthlyPAndI, prop.PropertyFinancial.PropertyFinancialsNOIAfterRR)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatNumber(Val(calcValue), 2) & "%"
         End If
@@ -441,7 +441,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculateTotalCost(ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateAddition(prop.PropertyFinancial.PropertyFinancialsROI_PurchasePrice, prop.PropertyFinancial.PropertyFinancialsROI_ClosingCostDollars)
-        calcValue = Val(Misc.GetOnlyNumbersAndDecimal(calcValue))
+        calcValue = Val(SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue))
         If Len(calcValue) > 0 Then
             Return FormatCurrency(calcValue, 0)
         End If
@@ -454,7 +454,7 @@ Partial Public Class SRBLImportExportBase
     Private Function CalculateTotalCashInvestment(ByRef prop As clsProperty) As String
         Dim calcValue As String = CalculateTotalCost(prop)
         calcValue = SRBLFinancialCalculations.CalculateSubtraction(calcValue, prop.PropertyFinancial.PropertyFinancialsROI_LoanAmount)
-        calcValue = Val(Misc.GetOnlyNumbersAndDecimal(calcValue))
+        calcValue = Val(SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue))
         If Len(calcValue) > 0 Then
             Return FormatCurrency(calcValue, 0)
         End If
@@ -462,7 +462,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculateNetCashReturnFirstYear(ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculateNetCashReturn(prop.PropertyFinancial.PropertyFinancialsROI_NOI, prop.PropertyFinancial.PropertyFinancialsROI_MonthlyPI)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatCurrency(Val(calcValue), 0)
         End If
@@ -470,7 +470,7 @@ Partial Public Class SRBLImportExportBase
 
     Private Function CalculatePrincipalReduction(ByRef prop As clsProperty) As String
         Dim calcValue As String = SRBLFinancialCalculations.CalculatePrincipalReduction(prop.PropertyFinancial.PropertyFinancialsInterestRate, prop.PropertyFinancial.PropertyFinancialsAmort, prop.PropertyFinancial.PropertyFinancialsROI_LoanAmount)
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatCurrency(Val(calcValue), 0)
         End If
@@ -480,7 +480,7 @@ Partial Public Class SRBLImportExportBase
         ' Both inputs arrive as formatted currency text from the helpers above, and each is
         ' recomputed from prop on this call.
         Dim calcValue As String = SRBLFinancialCalculations.CalculateTotalCashReturn(CalculateNetCashReturnFirstYear(prop), CalculatePrincipalReduction(prop))
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         calcValue = Val(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatCurrency(calcValue, 0)
@@ -491,7 +491,7 @@ Partial Public Class SRBLImportExportBase
         ' Investment and first-year return are recomputed from prop on every call; neither is
         ' stored back.
         Dim calcValue As String = SRBLFinancialCalculations.CalculateROI(CalculateTotalCashInvestment(prop), CalculateTotalCashReturnFirstYear(prop))
-        calcValue = Misc.GetOnlyNumbersAndDecimal(calcValue)
+        calcValue = SRBusinessLogic.[Global].Functions.Misc.GetOnlyNumbersAndDecimal(calcValue)
         If Len(calcValue) > 0 Then
             Return FormatNumber(Val(calcValue), 2) & "%"
         End If

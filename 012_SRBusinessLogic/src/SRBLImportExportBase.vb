@@ -37,7 +37,7 @@ Partial Public Class SRBLImportExportBase
         'convert value to data type that matches that field type
         Select Case field.CustomAttributeFieldDataTypeUC_FK
 
-            Case eFieldDataTypes.eBoolean
+            Case eCustomFieldDataTypes.eBoolean
 
                 ' Matching ignores case but not surrounding spaces, so " yes" is rejected.
                 Select Case LCase(value)
@@ -51,7 +51,7 @@ Partial Public Class SRBLImportExportBase
                         fillerr = True
                 End Select
 
-            Case eFieldDataTypes.eDate
+            Case eCustomFieldDataTypes.eDate
 
                 If IsDate(value) = True Then
                     ' The text is stored as given, not reformatted. It only has to pass IsDate
@@ -61,7 +61,7 @@ Partial Public Class SRBLImportExportBase
                     fillerr = True
                 End If
 
-            Case eFieldDataTypes.eNumeric, eFieldDataTypes.eMoney, eFieldDataTypes.eInteger, eFieldDataTypes.ePercent
+            Case eCustomFieldDataTypes.eDecimal, eCustomFieldDataTypes.eCurrency, eCustomFieldDataTypes.eInteger, eCustomFieldDataTypes.ePercent
 
                 If IsNumeric(value) = True Then
                     ' IsNumeric runs on the raw text before the non-numeric characters are
@@ -247,7 +247,7 @@ Partial Public Class SRBLImportExportBase
 
             ' The result comes straight from FillCustomAttributeValue. Financial entry details are
             ' not touched for custom attribute columns.
-            FillPropertyField = FillCustomAttributeValue(eTables.tblProperty, prop.CustomAttributeCollection, srfieldname, value)
+            FillPropertyField = FillCustomAttributeValue(eTables.ePropertyTable, prop.CustomAttributeCollection, srfieldname, value)
             Exit Function
 
         End If

@@ -89,7 +89,7 @@ Public Class SRBLProperty
 
         Dim ds As DataSet
 
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eFree Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             ds = objProperty.GetPropertyListByClass(pClassType, pABookUCs, ts, teamucs, pOnlyMyProperties, PUserIDs, pCanView, pCanApprove, pShowUnits, pPropertyuc)
         Else
             ds = objProperty.GetPropertyListByClass(pClassType, "", ts, teamucs, False, "", pCanView, _
@@ -190,13 +190,13 @@ Public Class SRBLProperty
                 End If
             End If
 
-            If OnlyMyProperties = False AndAlso ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eFree AndAlso (Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanViewAllRecords) Or Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanViewMasterView)) Then
+            If OnlyMyProperties = False AndAlso ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic AndAlso (Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) Or Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eApproveTransactions)) Then
                 sqlselect &= " LEFT OUTER JOIN tblPropertyRelatedSalespeople ON P.PropertyUC = tblPropertyRelatedSalespeople.PropertyRelatedSalespeoplePropertyUC_FK LEFT JOIN tblDeal ON tblDeal.PropertyUC_FK = P.PropertyUC LEFT JOIN tblDealRelatedSalespeople DS ON DS.DealRelatedSalespeopleDealUC_FK = tblDeal.DealUC"
-                If Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanViewAllRecords) Then
+                If Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) Then
                     sqlwhere &= " AND (PropertyRelatedSalespeopleABookUC_FK IN( " & UserUCs & ") OR P.PropertyPrivate = 0" & _
                                 " OR (ISNULL(tblDeal.Deleted, 0)=0 AND DS.DealRelatedSalespeopleABookUniqueCode_FK IN ( " & UserUCs & ")))"
                 End If
-                If Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanViewMasterView) Then
+                If Not secbl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eApproveTransactions) Then
                     sqlwhere &= " AND ((P.PropertyPrivate=1) OR (IsNull(Dealuc,0)=0) OR " & _
                                 "(tblDeal.DealType_FK=2 AND tblDeal.ApprovalStatus=3) OR " & _
                                 "(PropertyRelatedSalespeopleABookUC_FK IN (" & UserUCs & ")) OR " & _
@@ -244,14 +244,14 @@ Public Class SRBLProperty
 
     Public Function CanUserEditProperty(ByVal UserUCs As String, ByVal PropertyUC As Integer) As Boolean
 
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eFree Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             Return True
         End If
 
         Dim dt As DataTable
         Dim bl As New SRBLUserSecurity
 
-        If bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanEditAllRecords) Then
+        If bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditDealsOfOthers) Then
             Return True
         End If
         dt = objProperty.CanUserEditProperty(UserUCs, PropertyUC)
@@ -265,7 +265,7 @@ Public Class SRBLProperty
     Public Function CanUserViewProperty(ByVal UserUCs As String, ByVal PropertyUC As Integer) As Boolean
 
         Dim bl As New SRBLUserSecurity
-        If bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eCanViewAllRecords) Or (UserUCs = "") Or ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eFree Then
+        If bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) Or (UserUCs = "") Or ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             Return True
         End If
 

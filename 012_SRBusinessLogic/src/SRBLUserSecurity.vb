@@ -58,8 +58,8 @@ Public Class SRBLUserSecurity
                 contact.IsPrivate = False 'bug#1052 05/26/08
                 Dim ID As Integer = objABook.SaveContactInfo(UserID, contact)
                 'whoever adds a user has the name set to them as their AB
-                If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.Elite Or _
-                    ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.Enterprise Then
+                If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro Or _
+                    ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePremier Then
                     objABook.DeleteFromtblABookRelatedUsers(ID, contact.WhoEntered)
                 End If
 

@@ -575,7 +575,7 @@ Public Class SRBLReports
             ' Users holding ViewCommission pass an empty user ID; everyone else passes their own
             ' userid to the data layer. The right is checked against
             ' clsSYSATRAGlobal.dsSecurityRights, not against the userid argument.
-            If objSecurity.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ViewCommission) Then
+            If objSecurity.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewCommissionsOfOthers) Then
                 ds = objReports.loadTransData(dealid, "", userIsSalesperson)
             Else
                 ds = objReports.loadTransData(dealid, userid, userIsSalesperson)
@@ -618,7 +618,7 @@ Public Class SRBLReports
             ds = New DataSet
             ' Same rule as loadTransData: holders of ViewCommission pass an empty user ID, others
             ' pass userid.
-            If objSecurity.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ViewCommission) Then
+            If objSecurity.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewCommissionsOfOthers) Then
                 ds = objReports.loadRentRollData(propertyID, "", userIsSalesperson)
             Else
                 ds = objReports.loadRentRollData(propertyID, userid, userIsSalesperson)

@@ -59,8 +59,8 @@ Public Class SelectPictureSizeForm
             Dim w As Double
             Dim h As Double
 
-            w = ScaleX(CDbl(txtWidth.Text), unit, Enums.eScaleModeConstants.Pixel)
-            h = ScaleY(CDbl(txtHeight.Text), unit, Enums.eScaleModeConstants.Pixel)
+            w = ScaleX(CDbl(txtWidth.Text), unit, Enums.eScaleModeConstants.vbPixels)
+            h = ScaleY(CDbl(txtHeight.Text), unit, Enums.eScaleModeConstants.vbPixels)
 
             picturePreview.Height = h
             picturePreview.Width = w
@@ -152,8 +152,8 @@ Public Class SelectPictureSizeForm
                 ' With Lock ratio on, the width set here rewrites the height, and the height then
                 ' rewrites the width. Only the height stays at 100 pixels. For a 200 x 100 pixel
                 ' image in pixels, the result is 200 x 100.
-                txtWidth.Text = ScaleX(100, Enums.eScaleModeConstants.Pixel, unit)
-                txtHeight.Text = ScaleY(100, Enums.eScaleModeConstants.Pixel, unit)
+                txtWidth.Text = ScaleX(100, Enums.eScaleModeConstants.vbPixels, unit)
+                txtHeight.Text = ScaleY(100, Enums.eScaleModeConstants.vbPixels, unit)
         End Select
     End Sub
 
@@ -210,16 +210,16 @@ Public Class SelectPictureSizeForm
     End Sub
 
     Private Sub optInches_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optInches.CheckedChanged
-        If optInches.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.Inch)
+        If optInches.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.vbInches)
     End Sub
 
 
     Private Sub optCentimeters_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optCentimeters.CheckedChanged
-        If optCentimeters.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.Centimeter)
+        If optCentimeters.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.vbCentimeters)
     End Sub
 
     Private Sub optPixels_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optPixels.CheckedChanged
-        If optPixels.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.Pixel)
+        If optPixels.Checked = True Then PerformScaleConversion(Enums.eScaleModeConstants.vbPixels)
     End Sub
 
     Private Sub txtHeight_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHeight.TextChanged
@@ -258,27 +258,27 @@ Public Class SelectPictureSizeForm
     End Sub
 
     Public Shared Sub OpenForPath(ByVal path As String, ByVal pagewidth As Double, ByVal pageheight As Double, _
-    ByRef SelectedWidth As Double, ByRef SelectedHeight As Double, Optional ByVal DefaultUnit As Enums.eScaleModeConstants = Enums.eScaleModeConstants.Pixel)
+    ByRef SelectedWidth As Double, ByRef SelectedHeight As Double, Optional ByVal DefaultUnit As Enums.eScaleModeConstants = Enums.eScaleModeConstants.vbPixels)
 
         Dim selectimageform As New SelectPictureSizeForm
 
         selectimageform.picturePreview.Image = Image.FromFile(path)
 
         ' Any unit other than these three falls back to pixels.
-        If DefaultUnit <> Enums.eScaleModeConstants.Centimeter And DefaultUnit <> Enums.eScaleModeConstants.Inch And _
-            DefaultUnit <> Enums.eScaleModeConstants.Pixel Then DefaultUnit = Enums.eScaleModeConstants.Pixel
+        If DefaultUnit <> Enums.eScaleModeConstants.vbCentimeters And DefaultUnit <> Enums.eScaleModeConstants.vbInches And _
+            DefaultUnit <> Enums.eScaleModeConstants.vbPixels Then DefaultUnit = Enums.eScaleModeConstants.vbPixels
 
         selectimageform.unit = DefaultUnit
 
-        selectimageform.origwidth = ScaleX(selectimageform.picturePreview.Image.Width, Enums.eScaleModeConstants.Pixel, selectimageform.unit)
-        selectimageform.origheight = ScaleY(selectimageform.picturePreview.Image.Height, Enums.eScaleModeConstants.Pixel, selectimageform.unit)
+        selectimageform.origwidth = ScaleX(selectimageform.picturePreview.Image.Width, Enums.eScaleModeConstants.vbPixels, selectimageform.unit)
+        selectimageform.origheight = ScaleY(selectimageform.picturePreview.Image.Height, Enums.eScaleModeConstants.vbPixels, selectimageform.unit)
 
-        selectimageform.availwidth = ScaleX(pagewidth, Enums.eScaleModeConstants.Pixel, selectimageform.unit)
-        selectimageform.availheight = ScaleY(pageheight, Enums.eScaleModeConstants.Pixel, selectimageform.unit)
+        selectimageform.availwidth = ScaleX(pagewidth, Enums.eScaleModeConstants.vbPixels, selectimageform.unit)
+        selectimageform.availheight = ScaleY(pageheight, Enums.eScaleModeConstants.vbPixels, selectimageform.unit)
 
         selectimageform.txtAmt.Text = 20
         ' The step defaults to 20 pixels, expressed in the dialog unit.
-        selectimageform.txtAmt.Text = ScaleX(CDbl(selectimageform.txtAmt.Text), Enums.eScaleModeConstants.Pixel, selectimageform.unit)
+        selectimageform.txtAmt.Text = ScaleX(CDbl(selectimageform.txtAmt.Text), Enums.eScaleModeConstants.vbPixels, selectimageform.unit)
 
 
         ' The ratio is taken from the original size and is used by the Lock ratio handlers to
@@ -289,11 +289,11 @@ Public Class SelectPictureSizeForm
         ' Checking the option runs PerformScaleConversion from the dialog unit to itself. unit and
         ' the sizes must be set before this point.
         Select Case DefaultUnit
-            Case Enums.eScaleModeConstants.Pixel
+            Case Enums.eScaleModeConstants.vbPixels
                 selectimageform.optPixels.Checked = True
-            Case Enums.eScaleModeConstants.Centimeter
+            Case Enums.eScaleModeConstants.vbCentimeters
                 selectimageform.optCentimeters.Checked = True
-            Case Enums.eScaleModeConstants.Inch
+            Case Enums.eScaleModeConstants.vbInches
                 selectimageform.optInches.Checked = True
         End Select
 
@@ -306,8 +306,8 @@ Public Class SelectPictureSizeForm
 
         ' Sizes are held in the dialog unit and are returned in pixels. On Cancel both are 0
         ' before conversion.
-        SelectedWidth = ScaleX(selectimageform.selwidth, selectimageform.unit, Enums.eScaleModeConstants.Pixel)
-        SelectedHeight = ScaleY(selectimageform.selheight, selectimageform.unit, Enums.eScaleModeConstants.Pixel)
+        SelectedWidth = ScaleX(selectimageform.selwidth, selectimageform.unit, Enums.eScaleModeConstants.vbPixels)
+        SelectedHeight = ScaleY(selectimageform.selheight, selectimageform.unit, Enums.eScaleModeConstants.vbPixels)
 
     End Sub
 

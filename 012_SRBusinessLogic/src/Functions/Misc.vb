@@ -577,7 +577,7 @@ Labl1:
                                            ByVal teamucs As String, _
                                            ByVal ContactName As String, _
                                            Optional ByVal classtype As FenriLio.Enums.eABookClassTypes = Nothing, _
-                                           Optional ByVal entitytype As FenriLio.Enums.eABookEntityTypes = Enums.eABookEntityTypes.newIndividual) As Integer
+                                           Optional ByVal entitytype As FenriLio.Enums.eABookEntityTypes = Enums.eABookEntityTypes.eIndividual) As Integer
         Dim dt As DataTable
         Dim abook_contact As clsAddressBook
         Dim individual As clsAddressBookIndividual
@@ -592,7 +592,7 @@ Labl1:
         ContactName = Trim(StrConv(ContactName, VbStrConv.ProperCase))
         If ContactName = "" Then Return Nothing
 
-        If entitytype = Enums.eABookEntityTypes.newIndividual Then
+        If entitytype = Enums.eABookEntityTypes.eIndividual Then
             ' Only individuals are split into name parts; companies and entities use the whole
             ' name as FileAs.
             fullname = Contact.ParseName(ContactName)
@@ -643,7 +643,7 @@ Labl1:
             ' Only these three entity types are handled; the lines after the Select need
             ' abook_contact to be set by one of them.
             Select Case entitytype
-                Case Enums.eABookEntityTypes.newIndividual
+                Case Enums.eABookEntityTypes.eIndividual
                     individual = New clsAddressBookIndividual
 
                     abook_contact = individual
@@ -654,11 +654,11 @@ Labl1:
                     individual.Salutation = fullname.Salutation
                     individual.Suffix = fullname.Suffix
 
-                Case Enums.eABookEntityTypes.newCompany
+                Case Enums.eABookEntityTypes.eCompany
                     abook_contact = New clsAddressBookCompany
                     abook_contact.CompanyName = fileas
 
-                Case Enums.eABookEntityTypes.newEntity
+                Case Enums.eABookEntityTypes.eEntity
                     abook_contact = New clsAddressBookEntity
                     abook_contact.CompanyName = fileas
 

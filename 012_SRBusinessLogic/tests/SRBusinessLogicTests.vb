@@ -1,0 +1,46 @@
+Imports Xunit
+Imports SRBusinessLogic
+
+Public Class SRBLFinancialCalculationsTests
+    ' Worked by hand: 100,000 at 6% over 30 years (360 months) is 599.55 a month; interest only
+    ' is 6% of 100,000 over 12 months.
+    <Fact>
+    Public Sub LoanPaymentAmortizedAndInterestOnly()
+        Assert.Equal("$599.55", SRBLFinancialCalculations.CalculateMonthlyPandI("6", "360", "$100,000"))
+        Assert.Equal("$500.00", SRBLFinancialCalculations.CalculateMonthlyPandI("6%", "Interest Only", "100,000"))
+        Assert.Equal("", SRBLFinancialCalculations.CalculateMonthlyPandI("6", "0", "100000"))
+    End Sub
+
+    ' Income 150,000 less expenses 60,000 is an NOI of 90,000; on a price of 1,200,000 that is a
+    ' 7.5% cap rate.
+    <Fact>
+    Public Sub NOIAndCapRate()
+        Assert.Equal("$90,000", SRBLFinancialCalculations.CalculateNOI("$60,000", "$150,000"))
+        Assert.Equal("7.50", SRBLFinancialCalculations.CalculateCapRate("$1,200,000", "$90,000"))
+        Assert.Equal("", SRBLFinancialCalculations.CalculateCapRate("0", "$90,000"))
+    End Sub
+
+    ' Price 400,000 + closing 24,000 - loan 100,000 = 324,000 invested; NOI 36,000 - 12 x 1,500
+    ' paid on the loan = 18,000 returned; 18,000 / 324,000 = 5.56%.
+    <Fact>
+    Public Sub CashOnCash()
+        Assert.Equal("5.56%", SRBLFinancialCalculations.CalculateCashOnCash("$400,000", "$24,000", "$100,000", "$36,000", "$1,500"))
+        Assert.Equal("5.56%", SRBLFinancialCalculations.CalculateCashOnCash("324,000", "18,000"))
+    End Sub
+End Class
+
+Public Class SRBLUserSecurityTests
+    Private Shared Sub Create(ByVal userID As String, ByVal password As String)
+        Call (New SRBLUserSecurity).CreateUser(userID, password, "User", New ZallaLix.clsAddressBookIndividual, True, "", "")
+    End Sub
+
+    <Fact>
+    Public Sub NewUserIsRefusedWithTheExceptionOfItsFault()
+        Assert.Throws(Of SRBLExceptionUserIDContainsSpaces)(Sub() Create("john smith", "secret"))
+        Assert.Throws(Of SRBLExceptionInvalidUserIDLength)(Sub() Create("", "secret"))
+        Assert.Throws(Of SRBLExceptionInvalidUserIDLength)(Sub() Create(New String("a"c, 21), "secret"))
+        Assert.Throws(Of SRBLExceptionInvalidPasswordLength)(Sub() Create("jsmith", ""))
+        Assert.Throws(Of SRBLExceptionInvalidPasswordLength)(Sub() Create("jsmith", New String("p"c, 21)))
+        Assert.Throws(Of SRBLExceptionDefaultUserID)(Sub() Create("Default123", "secret"))
+    End Sub
+End Class
