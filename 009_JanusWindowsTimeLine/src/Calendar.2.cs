@@ -405,7 +405,7 @@ namespace Janus.Windows.TimeLine
         private bool isClosing;
         protected int rowHeigh;
         internal bool isDragging = false;
-        private ThreeStateForm myFormWin;
+        private DropDownForm myFormWin;
         internal Color selectedColor;
         internal TimeLineFormatStyle styles;
         private object draggingObject;
@@ -528,8 +528,8 @@ namespace Janus.Windows.TimeLine
             calendarSize.Height = (calendarSize.Height * 7) + 2;
             base.Size = calendarSize;
             this.shownDate = defaultDate.AddMonths(-3);
-            this.myFormWin = new ThreeStateForm();
-            this.myFormWin.UnDrop = new UnDropDelegate(this.UnDrop);
+            this.myFormWin = new DropDownForm();
+            this.myFormWin.DeactivateHandler = new JNSAB(this.UnDrop);
             this.myFormWin.Controls.Add(this);
             base.Dock = DockStyle.Fill;
             base.Location = new Point(0, 0);

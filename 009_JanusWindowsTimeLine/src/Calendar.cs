@@ -86,7 +86,7 @@ namespace Janus.Windows.TimeLine
 		private DateTime maxDate = DateTime.MinValue.AddMonths(1);
 		private ScrollBarStyle scrollBarStyle;
 		private JNSAC dropOwner;
-		private JNSAH dropForm;
+		private DropDownForm dropForm;
 		internal bool platformSupported;
 		private bool terminating;
 		private Rectangle savedBounds;
@@ -3106,9 +3106,9 @@ namespace Janus.Windows.TimeLine
 
 			this.Visible = false;
 
-			this.dropForm = new JNSAH();
+			this.dropForm = new DropDownForm();
 
-			this.dropForm.va = new JNSAB(UnDrop);
+			this.dropForm.DeactivateHandler = new JNSAB(UnDrop);
 			this.dropOwner = owner;
 			this.ComputeSizes();
 			this.ComputeDroppedControlSize();

@@ -6,7 +6,7 @@ using Janus.Windows.Common.Layouts;
 
 namespace Janus.Windows.TimeLine
 {
-    [TypeConverter(typeof(TimeLineFieldsConverter))]
+    [TypeConverter(typeof(Janus.Windows.Common.CollectionConverter))]
     public class TimeLineFieldCollection : System.Collections.CollectionBase, IJanusXmlLayoutsSupport
     {
 		string IJanusXmlLayoutsSupport.Identifier

@@ -14,9 +14,9 @@ namespace Janus.Windows.TimeLine
 		private object tag;
 		private TimeLineFormatStyle style;
 		/// <summary>
-		/// GroupDescriptorNode
+		/// RowNode
 		/// </summary>
-		private Janus.Windows.TimeLine.Internal.GroupDescriptorNode groupDescriptor = null;
+		private RowNode groupDescriptor = null;
 
 		/// <summary>
 		/// TimeLine
@@ -25,7 +25,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// IGroupDescriptorNodeCollection
 		/// </summary>
-		private Internal.GroupDescriptorNodeCollection nodes = null;
+		private RowNodeCollection nodes = null;
 		/// <summary>
 		/// Reference to the parent group.
 		/// </summary>
@@ -41,7 +41,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// PseudoItem
 		/// </summary>
-		private Janus.Windows.TimeLine.Internal.FenderItem nodeItem = null;
+		private TimeLineItem nodeItem = null;
 		/// <summary>
 		/// Image Index.
 		/// </summary>
@@ -63,7 +63,7 @@ namespace Janus.Windows.TimeLine
 		/// value-list override, then group prefix, then subtotals. Later changes to the group or
 		/// items do not rebuild it; only the GroupCaption setter replaces it.
 		/// </summary>
-		internal TimeLineGroupRow(TimeLineGroup group, object value, GroupDescriptorNodeCollection nodes, GroupDescriptorNode node, TimeLine timeLine, TimeLineGroupRow parentRow)
+		internal TimeLineGroupRow(TimeLineGroup group, object value, RowNodeCollection nodes, RowNode node, TimeLine timeLine, TimeLineGroupRow parentRow)
 		{
 			// Hold references!
 			this.group = group;
@@ -184,16 +184,16 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// GroupDescriptorNode
+		/// RowNode
 		/// </summary>
-		internal Janus.Windows.TimeLine.Internal.GroupDescriptorNode GetGroupDescriptorNode()
+		internal RowNode GetGroupDescriptorNode()
 		{
 			return this.groupDescriptor;
 		}
 		/// <summary>
-		/// GroupDescriptorNode
+		/// RowNode
 		/// </summary>
-		internal void SetGroupDescriptorNode(Janus.Windows.TimeLine.Internal.GroupDescriptorNode value)
+		internal void SetGroupDescriptorNode(RowNode value)
 		{
 			this.groupDescriptor = value;
 		}
@@ -338,7 +338,7 @@ namespace Janus.Windows.TimeLine
 					if (filterCondition == null)
 						return items.Count;
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 						if (filterCondition.Evaluate(node.GetTimeLineItem()))
 							cnt++;
 
@@ -350,7 +350,7 @@ namespace Janus.Windows.TimeLine
 					// null when every value is null or filtered out.
 					object currentMax = null;
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -377,7 +377,7 @@ namespace Janus.Windows.TimeLine
 
 					object currentMin = null;
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -406,7 +406,7 @@ namespace Janus.Windows.TimeLine
 				// numeric values gives null.
 				case AggregateFunction.Average:
 
-					foreach(GroupDescriptorNode node in items)
+					foreach(RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -429,7 +429,7 @@ namespace Janus.Windows.TimeLine
 				// and StdDeviation.
 				case AggregateFunction.Sum:
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -449,7 +449,7 @@ namespace Janus.Windows.TimeLine
 				// Count counts the nodes.
 				case AggregateFunction.ValueCount:
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -469,7 +469,7 @@ namespace Janus.Windows.TimeLine
 
 					double samp = 0.0;
 
-					foreach (GroupDescriptorNode node in items)
+					foreach (RowNode node in items)
 					{
 						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
 						{
@@ -549,14 +549,14 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// TimeLineGroupRowMapItem
 		/// </summary>
-		internal Janus.Windows.TimeLine.Internal.FenderItem GetFenderItem()
+		internal TimeLineItem GetFenderItem()
 		{
 			return nodeItem;
 		}
 		/// <summary>
 		/// TimeLineGroupRowMapItem
 		/// </summary>
-		internal void SetFenderItem(Janus.Windows.TimeLine.Internal.FenderItem value)
+		internal void SetFenderItem(TimeLineItem value)
 		{
 			nodeItem = value;
 		}
@@ -576,7 +576,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				foreach (GroupDescriptorNode node in this.nodes)
+				foreach (RowNode node in this.nodes)
                     if (node.GetTimeLineItem() != null)
 					    items.Add(node.GetTimeLineItem());
 			}
@@ -605,7 +605,7 @@ namespace Janus.Windows.TimeLine
 				ArrayList groups = new ArrayList();
 				TimeLineGroupRow groupRow;
 
-				foreach (GroupDescriptorNode node in this.nodes)
+				foreach (RowNode node in this.nodes)
 				{
 					if (node.Type == RowType.Group)
 					{
@@ -640,7 +640,7 @@ namespace Janus.Windows.TimeLine
 			if (nodes != null)
 			{
 				object[] objects = new object[nodes.Count];
-				GroupDescriptorNode node;
+				RowNode node;
 
 				for (int i = 0; i < nodes.Count; i ++)
 				{
