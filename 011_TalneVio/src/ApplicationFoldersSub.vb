@@ -133,7 +133,7 @@ Public Class TransactionsSubFolder
     End Sub
     Protected Overrides ReadOnly Property GetPreviewControlType() As System.Type
         Get
-            Return GetType(ControlLayer.TransactionDataControl)
+            Return GetType(TransactionDataControl)
         End Get
     End Property
 
@@ -239,7 +239,7 @@ Public Class TransactionsFolder
     End Sub
     Protected Overrides ReadOnly Property GetPreviewControlType() As System.Type
         Get
-            Return GetType(ControlLayer.TransactionDataControl)
+            Return GetType(TransactionDataControl)
         End Get
     End Property
 #End Region
@@ -563,7 +563,7 @@ Public Class PropertiesSubFolder
     End Sub
     Protected Overrides ReadOnly Property GetPreviewControlType() As System.Type
         Get
-            Return GetType(ControlLayer.PropertyDataControl)
+            Return GetType(PropertyDataControl)
         End Get
     End Property
 
@@ -581,7 +581,7 @@ Public Class PropertiesSubFolder
             Dim selectedProperty As Long
             ' Val returns 0 for empty or non-numeric text. Because propertyUC also starts at
             ' 0, a call that reads an empty box exits at the next line and fetches nothing.
-            selectedProperty = Val(CType(PreviewControl, ControlLayer.PropertyDataControl).txtPropertyUC.Text)
+            selectedProperty = Val(CType(PreviewControl, PropertyDataControl).txtPropertyUC.Text)
             If selectedProperty = propertyUC Then Exit Sub
             Dim propData As SRBusinessLogic.SRBLProperty = New SRBusinessLogic.SRBLProperty
             Dim propDetailTable As DataTable
@@ -593,21 +593,21 @@ Public Class PropertiesSubFolder
             If propDetailTable.Rows.Count > 0 Then
                 ' Appending "" turns a DBNull column value into an empty string, so a missing
                 ' value blanks the box instead of failing the assignment.
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtBlock.Text = propDetailTable.Rows(0)("PropertyBlock") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtLot.Text = propDetailTable.Rows(0)("PropertyLot") & ""
+                CType(PreviewControl, PropertyDataControl).txtBlock.Text = propDetailTable.Rows(0)("PropertyBlock") & ""
+                CType(PreviewControl, PropertyDataControl).txtLot.Text = propDetailTable.Rows(0)("PropertyLot") & ""
 
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumSqFt.Text = propDetailTable.Rows(0)("PropertySqFeet") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumBeds.Text = propDetailTable.Rows(0)("PropertyNumberBeds") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumFloors.Text = propDetailTable.Rows(0)("PropertyNumberFloors") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumBaths.Text = propDetailTable.Rows(0)("PropertyNumberBaths") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumRooms.Text = propDetailTable.Rows(0)("PropertyNumberRooms") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtRoomLayout.Text = propDetailTable.Rows(0)("PropertyRoomLayout") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumSqFt.Text = propDetailTable.Rows(0)("PropertySqFeet") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumBeds.Text = propDetailTable.Rows(0)("PropertyNumberBeds") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumFloors.Text = propDetailTable.Rows(0)("PropertyNumberFloors") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumBaths.Text = propDetailTable.Rows(0)("PropertyNumberBaths") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumRooms.Text = propDetailTable.Rows(0)("PropertyNumberRooms") & ""
+                CType(PreviewControl, PropertyDataControl).txtRoomLayout.Text = propDetailTable.Rows(0)("PropertyRoomLayout") & ""
 
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtLotSize.Text = propDetailTable.Rows(0)("PropertyLotSize") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtBuildingSize.Text = propDetailTable.Rows(0)("PropertyBuildingSize") & ""
+                CType(PreviewControl, PropertyDataControl).txtLotSize.Text = propDetailTable.Rows(0)("PropertyLotSize") & ""
+                CType(PreviewControl, PropertyDataControl).txtBuildingSize.Text = propDetailTable.Rows(0)("PropertyBuildingSize") & ""
 
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumBuildings.Text = propDetailTable.Rows(0)("PropertyNumberBuildings") & ""
-                CType(PreviewControl, ControlLayer.PropertyDataControl).txtNumUnits.Text = propDetailTable.Rows(0)("PropertyNumberTotalUnits") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumBuildings.Text = propDetailTable.Rows(0)("PropertyNumberBuildings") & ""
+                CType(PreviewControl, PropertyDataControl).txtNumUnits.Text = propDetailTable.Rows(0)("PropertyNumberTotalUnits") & ""
 
 
             End If

@@ -97,7 +97,7 @@ Partial Class AppointmentsForm
         Me.lblOwner = New SRCustomControls.SRLabel
         Me.lblSubject = New SRCustomControls.SRLabel
         Me.cboOwners = New SRCustomControls.SRUIComboBox
-        Me.TalneVioDataSet = New TalneVio.TalneVioDataSet
+        Me.TalneVioDataSet = New SRBusinessLogic.TalneVioDataSet
         Me.pnlAppointmentTime = New Janus.Windows.EditControls.UIGroupBox
         Me.chkCompleted = New SRCustomControls.SRCheckBox
         Me.chkPrivate = New SRCustomControls.SRCheckBox

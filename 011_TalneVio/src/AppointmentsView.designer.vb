@@ -53,7 +53,7 @@
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(AppointmentsView))
         Dim ScheduleLayout1 As Janus.Windows.Schedule.ScheduleLayout = New Janus.Windows.Schedule.ScheduleLayout
-        Me.TalneVioDataSet1 = New TalneVio.TalneVioDataSet
+        Me.TalneVioDataSet1 = New SRBusinessLogic.TalneVioDataSet
         Me.cmdDayView = New Janus.Windows.UI.CommandBars.UICommand("cmdDayView")
         Me.cmdWorkWeek = New Janus.Windows.UI.CommandBars.UICommand("cmdWorkWeek")
         Me.cmdWeek = New Janus.Windows.UI.CommandBars.UICommand("cmdWeek")

@@ -26,7 +26,7 @@ Partial Class ContentViewControl
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.DataSet = New TalneVio.TalneVioDataSet
+        Me.DataSet = New SRBusinessLogic.TalneVioDataSet
         CType(Me.DataSet, System.ComponentModel.ISupportInitialize).BeginInit()
         '
         'DataSet

@@ -81,7 +81,7 @@ Public Class TalneVioApp
     'NOTE: The following procedure is required by the Component Designer
     'It can be modified using the Component Designer.  Do not modify it
     'using the code editor.
-    Friend WithEvents TalneVioDataSet As TalneVio.TalneVioDataSet
+    Friend WithEvents TalneVioDataSet As SRBusinessLogic.TalneVioDataSet
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
     End Sub
 
@@ -412,6 +412,7 @@ Public Class TalneVioApp
 
             mApplication.mRootFolder = New RootFolder
             mApplication.mMainForm = New MainForm
+            mApplication.AppMainForm = mApplication.mMainForm
             Dim edition As String
             If GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) And GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 edition = "Team Edition"

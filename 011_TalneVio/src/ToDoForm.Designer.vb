@@ -16,7 +16,7 @@ Partial Class ToDoForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents imageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents TalneVioDataSet As TalneVio.TalneVioDataSet
+    Friend WithEvents TalneVioDataSet As SRBusinessLogic.TalneVioDataSet
     Friend WithEvents cmAppointmentForm As Janus.Windows.UI.CommandBars.UICommandManager
     Friend WithEvents UiCommandBar1 As Janus.Windows.UI.CommandBars.UICommandBar
     Friend WithEvents SQLSelectCommand1 As System.Data.SqlClient.SqlCommand
@@ -74,7 +74,7 @@ Partial Class ToDoForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ToDoForm))
-        Me.TalneVioDataSet = New TalneVio.TalneVioDataSet
+        Me.TalneVioDataSet = New SRBusinessLogic.TalneVioDataSet
         Me.cmdSave = New Janus.Windows.UI.CommandBars.UICommand("cmdSave")
         Me.cmdDelete = New Janus.Windows.UI.CommandBars.UICommand("cmdDelete")
         Me.cmdSave1 = New Janus.Windows.UI.CommandBars.UICommand("cmdSave")

@@ -11,7 +11,7 @@ Partial Class ToDoGridEXView
         MyBase.Dispose(disposing)
     End Sub
     Friend WithEvents images As System.Windows.Forms.ImageList
-    Friend WithEvents tempDataSet As TalneVio.TalneVioDataSet
+    Friend WithEvents tempDataSet As SRBusinessLogic.TalneVioDataSet
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -27,7 +27,7 @@ Partial Class ToDoGridEXView
         Dim ToDoGridEXView_Overdue_Layout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
         Dim ToDoGridEXView_Completed_Layout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
         Dim ToDoGridEXView_Resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ToDoGridEXView))
-        Me.tempDataSet = New TalneVio.TalneVioDataSet
+        Me.tempDataSet = New SRBusinessLogic.TalneVioDataSet
         Me.images = New System.Windows.Forms.ImageList(Me.components)
         CType(Me.GridEX, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmHeader, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -487,6 +487,71 @@ Public Class GridEx
         ' -2 is also turned into -1.
         If GetPositionOfPreviousRecordInGridex < 0 Then GetPositionOfPreviousRecordInGridex = -1
     End Function
+    ''' <summary>
+    ''' The row the selection helpers work on: with fromSelection True the row of the first
+    ''' selected item (the current row when nothing is selected), else the current row. Nothing
+    ''' when the grid has no such row.
+    ''' </summary>
+    Public Shared Function GetSelectedRow(ByVal gex As Janus.Windows.GridEX.GridEX, Optional ByVal fromSelection As Boolean = False) As Janus.Windows.GridEX.GridEXRow
+        If fromSelection AndAlso gex.SelectedItems.Count > 0 Then
+            Return gex.SelectedItems(0).GetRow()
+        End If
+        Return gex.GetRow()
+    End Function
+
+    ''' <summary>
+    ''' The selected row's cell in the column: its shown text when displayText is True, else its
+    ''' value (for a list column the key behind the text). "" when there is no record row or no
+    ''' value.
+    ''' </summary>
+    Public Shared Function GetSelectedCellValue(ByVal gex As Janus.Windows.GridEX.GridEX, ByVal columnkey As String, Optional ByVal fromSelection As Boolean = True, Optional ByVal displayText As Boolean = True) As String
+        Dim row As Janus.Windows.GridEX.GridEXRow = GetSelectedRow(gex, fromSelection)
+        If row Is Nothing OrElse row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then Return ""
+        If displayText Then
+            Return row.Cells(columnkey).Text & ""
+        Else
+            Return row.Cells(columnkey).Value & ""
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Writes a value into the selected row's cell in the column; with updateData True the grid's
+    ''' pending edit is committed to its data source at once.
+    ''' </summary>
+    Public Shared Sub SetSelectedCellValue(ByVal gex As Janus.Windows.GridEX.GridEX, ByVal columnkey As String, ByVal value As Object, Optional ByVal fromSelection As Boolean = True, Optional ByVal updateData As Boolean = False)
+        Dim row As Janus.Windows.GridEX.GridEXRow = GetSelectedRow(gex, fromSelection)
+        If row Is Nothing OrElse row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then Exit Sub
+        row.Cells(columnkey).Value = value
+        If updateData Then gex.UpdateData()
+    End Sub
+
+    ''' <summary>
+    ''' The type of the current row (record, group header or new record). A grid without a
+    ''' current row reads as a group header, so callers take no record action on it.
+    ''' </summary>
+    Public Shared Function GetSelectedRowType(ByVal gex As Janus.Windows.GridEX.GridEX) As Janus.Windows.GridEX.RowType
+        Dim row As Janus.Windows.GridEX.GridEXRow = gex.GetRow()
+        If row Is Nothing Then Return Janus.Windows.GridEX.RowType.GroupHeader
+        Return row.RowType
+    End Function
+
+    ''' <summary>
+    ''' The position of the current row, -1 when there is none.
+    ''' </summary>
+    Public Shared Function GetSelectedCellRowNum(ByVal gex As Janus.Windows.GridEX.GridEX) As Integer
+        Return gex.Row
+    End Function
+
+    ''' <summary>
+    ''' Shows the selected row's cell in the column in bold, or plain again when bold is False.
+    ''' </summary>
+    Public Shared Sub SetSelectedCellBold(ByVal gex As Janus.Windows.GridEX.GridEX, ByVal columnkey As String, ByVal fromSelection As Boolean, ByVal bold As Boolean)
+        Dim row As Janus.Windows.GridEX.GridEXRow = GetSelectedRow(gex, fromSelection)
+        If row Is Nothing OrElse row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then Exit Sub
+        Dim style As New Janus.Windows.GridEX.GridEXFormatStyle
+        style.FontBold = IIf(bold, Janus.Windows.GridEX.TriState.True, Janus.Windows.GridEX.TriState.False)
+        row.Cells(columnkey).FormatStyle = style
+    End Sub
 #End Region
 
 End Class
