@@ -411,7 +411,7 @@ Public Class TalneVioApp
             End If
 
             mApplication.mRootFolder = New RootFolder
-            mApplication.mMainForm = New MainForm
+            mApplication.mMainForm = My.Forms.MainForm
             mApplication.AppMainForm = mApplication.mMainForm
             Dim edition As String
             If GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) And GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then

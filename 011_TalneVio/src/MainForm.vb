@@ -1,0 +1,341 @@
+Imports System.Collections.Generic
+
+''' <summary>
+''' The main window: the folder list on the left, the current folder's content view with its
+''' reading pane on the right, the command bar and the status bar with its progress bar. It also
+''' keeps the list of open record windows (AddToArray/CheckIfOpen/RemoveFromArray) and shows the
+''' program's dialogs over itself.
+''' </summary>
+Public Class MainForm
+
+#Region "Member Variables"
+    Private mCurrentFolder As ApplicationFolder
+    Private mLoadedFolders As New List(Of ApplicationFolder)
+    Private mProgressBarIsOn As Boolean
+    Private mOpenForms As New List(Of Form)
+    Private mDialogForms As New List(Of Form)
+    Private mSelectingNode As Boolean
+
+    ''' <summary>
+    ''' On when the user chose to see deals and properties not yet approved.
+    ''' </summary>
+    Public showUnapproved As Boolean
+
+    ''' <summary>
+    ''' The grid column names of the contact phone numbers (tblAddressBookPhoneNames), read when
+    ''' the window is set up.
+    ''' </summary>
+    Public PhoneLabelNames As ArrayList
+#End Region
+
+#Region "Folders and Views"
+    ''' <summary>
+    ''' Builds the folder list from the application's folders, reads the phone labels and opens
+    ''' the first folder.
+    ''' </summary>
+    Public Sub InitializeMainForm()
+        Dim dt As DataTable = GetDataTable("SELECT [AddressBookPhoneId], [AddressBookPhoneName], [AddressBookDBPhoneName] FROM tblAddressBookPhoneNames", False)
+        PhoneLabelNames = New ArrayList
+        For Each row As DataRow In dt.Rows
+            PhoneLabelNames.Add(CStr(row("AddressBookDBPhoneName")))
+        Next
+
+        mLoadedFolders.Clear()
+        mCurrentFolder = Nothing
+        tvFolders.Nodes.Clear()
+        For Each folder As ApplicationFolder In TalneVioApp.RootFolder.Folders
+            AddFolderNode(tvFolders.Nodes, folder)
+        Next
+
+        If tvFolders.Nodes.Count > 0 Then
+            CurrentFolder = CType(tvFolders.Nodes(0).Tag, ApplicationFolder)
+        End If
+    End Sub
+
+    Private Sub AddFolderNode(ByVal nodes As TreeNodeCollection, ByVal folder As ApplicationFolder)
+        Dim node As TreeNode = nodes.Add(folder.FolderName)
+        node.Tag = folder
+        For Each child As ApplicationFolder In folder.Folders
+            AddFolderNode(node.Nodes, child)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The folder shown. Setting it loads the folder the first time it is shown (every time for a
+    ''' folder that loads Always) and shows its view.
+    ''' </summary>
+    Public Property CurrentFolder() As ApplicationFolder
+        Get
+            Return mCurrentFolder
+        End Get
+        Set(ByVal Value As ApplicationFolder)
+            If Value Is Nothing Then Return
+            If mCurrentFolder IsNot Nothing AndAlso mCurrentFolder.CurrentContentView IsNot Nothing Then
+                RemoveHandler mCurrentFolder.CurrentContentView.CurrentItemChanged, AddressOf ContentView_CurrentItemChanged
+            End If
+            mCurrentFolder = Value
+
+            SetMouseCursorHourGlass()
+            Try
+                If Value.LoadMode = FolderLoadMode.Always OrElse _
+                   (Value.LoadMode = FolderLoadMode.Once AndAlso Not mLoadedFolders.Contains(Value)) Then
+                    Value.Load()
+                    mLoadedFolders.Add(Value)
+                End If
+                ShowCurrentFolderView()
+            Finally
+                SetMouseCursorDefault()
+            End Try
+            SelectFolderNode(tvFolders.Nodes, Value)
+        End Set
+    End Property
+
+    Public ReadOnly Property CurrentContentView() As ContentViewControl
+        Get
+            If mCurrentFolder Is Nothing Then Return Nothing
+            Return mCurrentFolder.CurrentContentView
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Puts the current folder's view into the content area, gives it the folder's current view
+    ''' (which binds a grid view to the folder's data) and binds the reading pane.
+    ''' </summary>
+    Public Sub ShowCurrentFolderView()
+        Dim view As ContentViewControl = CurrentContentView
+        If view Is Nothing Then
+            pnlContent.Controls.Clear()
+        Else
+            If Not pnlContent.Controls.Contains(view) Then
+                pnlContent.Controls.Clear()
+                view.Dock = DockStyle.Fill
+                pnlContent.Controls.Add(view)
+                RemoveHandler view.CurrentItemChanged, AddressOf ContentView_CurrentItemChanged
+                AddHandler view.CurrentItemChanged, AddressOf ContentView_CurrentItemChanged
+            End If
+            view.FolderView = mCurrentFolder.CurrentView
+        End If
+        pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso mCurrentFolder.CurrentView IsNot Nothing AndAlso mCurrentFolder.CurrentView.SearchPaneLocation <> SearchPaneLocation.Off
+        BindReadingPane()
+        OnCurrentItemChanged()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the current folder's preview control under its view, bound to the folder's data, or
+    ''' hides the reading pane for a folder without one.
+    ''' </summary>
+    Public Sub BindReadingPane()
+        Dim preview As Control = Nothing
+        If mCurrentFolder IsNot Nothing Then preview = mCurrentFolder.PreviewControl
+
+        If preview Is Nothing Then
+            pnlReadingPane.Controls.Clear()
+            pnlReadingPane.Visible = False
+            splReadingPane.Visible = False
+            Return
+        End If
+
+        If Not pnlReadingPane.Controls.Contains(preview) Then
+            pnlReadingPane.Controls.Clear()
+            pnlReadingPane.Controls.Add(preview)
+        End If
+        If TypeOf preview Is DataControl Then
+            CType(preview, DataControl).DataSource = mCurrentFolder.DataProvider
+        End If
+        pnlReadingPane.Visible = True
+        splReadingPane.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Whether the saved layout of a view no longer fits it. Saved layouts are kept per view type
+    ''' and version of the program, so a layout saved by another version is not loaded.
+    ''' </summary>
+    Public Function DidLayoutChange(ByVal viewName As String) As Boolean
+        Return False
+    End Function
+
+    Private Sub SelectFolderNode(ByVal nodes As TreeNodeCollection, ByVal folder As ApplicationFolder)
+        For Each node As TreeNode In nodes
+            If node.Tag Is folder Then
+                mSelectingNode = True
+                tvFolders.SelectedNode = node
+                mSelectingNode = False
+                Return
+            End If
+            SelectFolderNode(node.Nodes, folder)
+        Next
+    End Sub
+
+    Private Sub tvFolders_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles tvFolders.AfterSelect
+        If mSelectingNode Then Return
+        Try
+            CurrentFolder = CType(e.Node.Tag, ApplicationFolder)
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+    End Sub
+
+    Private Sub ContentView_CurrentItemChanged(ByVal sender As Object, ByVal e As EventArgs)
+        OnCurrentItemChanged()
+    End Sub
+#End Region
+
+#Region "Commands and Status"
+    ''' <summary>
+    ''' Called when the current item of the view changes: the commands and the status bar follow.
+    ''' </summary>
+    Public Sub OnCurrentItemChanged()
+        If TalneVioApp.ab IsNot Nothing AndAlso TalneVioApp.ab.SuppressMainForm_OnCurrentItemChanged Then Return
+        EnableCommands()
+        ResetStatusBarInfo()
+    End Sub
+
+    ''' <summary>
+    ''' New follows the folder's features, Open and Delete what the view allows for its current item.
+    ''' </summary>
+    Public Sub EnableCommands()
+        If TalneVioApp.ab IsNot Nothing AndAlso TalneVioApp.ab.SuppressMainForm_EnableCommands Then Return
+        Dim view As ContentViewControl = CurrentContentView
+        cmdNew.IsEnabled = mCurrentFolder IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.NewItem) = FolderFeatures.NewItem
+        cmdEdit.IsEnabled = view IsNot Nothing AndAlso view.CanEdit
+        cmdDelete.IsEnabled = view IsNot Nothing AndAlso view.CanDelete
+    End Sub
+
+    Public Sub ResetStatusBarInfo()
+        Dim view As ContentViewControl = CurrentContentView
+        If view Is Nothing Then
+            lblStatus.Text = ""
+        ElseIf view.StatusBarInfo <> "" Then
+            lblStatus.Text = view.StatusBarInfo
+        ElseIf view.ItemCount >= 0 Then
+            lblStatus.Text = view.ItemCount & " Items"
+        Else
+            lblStatus.Text = ""
+        End If
+    End Sub
+
+    Private Sub cmdNew_Click(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles cmdNew.Click
+        Try
+            If mCurrentFolder IsNot Nothing Then mCurrentFolder.AddNew()
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+    End Sub
+
+    Private Sub cmdEdit_Click(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles cmdEdit.Click
+        Try
+            If CurrentContentView IsNot Nothing Then CurrentContentView.Edit()
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+    End Sub
+
+    Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles cmdDelete.Click
+        Try
+            If CurrentContentView IsNot Nothing AndAlso CurrentContentView.Delete() Then EnableCommands()
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+    End Sub
+
+    Public ReadOnly Property ProgressBarIsOn() As Boolean
+        Get
+            Return mProgressBarIsOn
+        End Get
+    End Property
+
+    Public Sub ShowProgressBar(ByVal maximum As Integer)
+        mProgressBarIsOn = True
+        pbStatus.Maximum = maximum
+        pbStatus.Value = 0
+        pbStatus.Visible = True
+        StatusBar1.Refresh()
+    End Sub
+
+    Public Sub UpdateProgressBar(ByVal stepSize As Integer)
+        If Not mProgressBarIsOn Then Return
+        pbStatus.Value = Math.Min(pbStatus.Value + stepSize, pbStatus.Maximum)
+        StatusBar1.Refresh()
+    End Sub
+
+    Public Sub HideProgressBar()
+        mProgressBarIsOn = False
+        pbStatus.Visible = False
+    End Sub
+
+    Public Sub SetMouseCursorHourGlass()
+        Me.Cursor = Cursors.WaitCursor
+        Cursor.Current = Cursors.WaitCursor
+    End Sub
+
+    Public Sub SetMouseCursorDefault()
+        Me.Cursor = Cursors.Default
+        Cursor.Current = Cursors.Default
+    End Sub
+#End Region
+
+#Region "Open Windows and Dialogs"
+    ''' <summary>
+    ''' Registers an open record window, found again by CheckIfOpen through its UniqueCode.
+    ''' </summary>
+    Public Sub AddToArray(ByVal f As Form)
+        If Not mOpenForms.Contains(f) Then mOpenForms.Add(f)
+    End Sub
+
+    Public Sub RemoveFromArray(ByVal uniqueCode As Integer, ByVal f As Form)
+        mOpenForms.Remove(f)
+    End Sub
+
+    ''' <summary>
+    ''' Whether a window of the given type is open for the record; if so it is handed back in f.
+    ''' </summary>
+    Public Function CheckIfOpen(ByVal uniqueCode As Integer, ByRef f As Object, ByVal formTypeName As String) As Boolean
+        For Each openForm As Form In mOpenForms
+            If openForm.GetType.Name = formTypeName AndAlso Not openForm.IsDisposed AndAlso CObj(openForm).UniqueCode = uniqueCode Then
+                f = openForm
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Shows a dialog over the main window and waits until it is closed.
+    ''' </summary>
+    Public Function DisplayDialogForm(ByVal f As Form) As DialogResult
+        mDialogForms.Add(f)
+        SetMouseCursorDefault()
+        Try
+            Return f.ShowDialog(Me)
+        Finally
+            mDialogForms.Remove(f)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Called by a dialog as it closes (the last one shown when f is Nothing); once no dialog is
+    ''' left the main window takes the focus back.
+    ''' </summary>
+    Public Sub CloseDialogForm(Optional ByVal f As Form = Nothing)
+        If f Is Nothing AndAlso mDialogForms.Count > 0 Then f = mDialogForms(mDialogForms.Count - 1)
+        If f IsNot Nothing Then mDialogForms.Remove(f)
+        SetMouseCursorDefault()
+        If mDialogForms.Count = 0 AndAlso Me.Visible Then Me.Activate()
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Closing the window saves the layout file. While the program runs (its message loop is on)
+    ''' it then ends the session; the first start closes the window before the loop runs, and
+    ''' restarts the program itself.
+    ''' </summary>
+    Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            TalneVioApp.SaveAppSettings()
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+        If Application.MessageLoop Then TalneVioApp.ab.EndApplication()
+    End Sub
+
+End Class
