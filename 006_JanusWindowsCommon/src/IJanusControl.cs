@@ -53,7 +53,22 @@ namespace Janus.Windows.Common
         /// <summary>
         /// PredefinedStyles
         /// </summary>
-        PredefinedStyles
+        PredefinedStyles,
+        // The features TimeLine (009) answers for in its IJanusControl.Supports.
+        DropDownCalendars,
+        Exports,
+        LayoutsVisualEditor,
+        RootFieldOwnerVisualEditor,
+        Styles,
+        Tooltips,
+        AlphaBlending,
+        Icons,
+        // The features ButtonBar (004) answers for in its IJanusControl.Supports.
+        Grouping,
+        ControlScrolling,
+        HorizontalScroll,
+        VerticalScroll,
+        NativeXmlLayouts
     }
 
 	/// <summary>

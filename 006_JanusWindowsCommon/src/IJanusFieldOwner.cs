@@ -34,7 +34,10 @@ namespace Janus.Windows.Common
         /// <summary>
         /// Filter condition
         /// </summary>
-		FilterCondition
+		FilterCondition,
+		// The features TimeLine (009) answers for in its IJanusFieldOwner.Supports.
+		DropDownCalendars,
+		MultipleSortKeys
 	}
 
 	/// <summary>

@@ -49,6 +49,20 @@ namespace Janus.Windows.Common
         /// <summary>
         /// Groups by seconds.
         /// </summary>
-	    Second
+	    Second,
+	    // The intervals TimeLine's groups and fields (009) answer for in Supports/SupportGroupInterval.
+	    None,
+	    Day,
+	    Week,
+	    RelativeWeek,
+	    RelativeMonth,
+	    RelativeYear,
+	    HalfHour,
+	    Minutes1,
+	    Minutes2,
+	    Minutes5,
+	    Minutes10,
+	    Minutes15,
+	    Minutes30
 	}
 }

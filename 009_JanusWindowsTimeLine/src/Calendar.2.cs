@@ -488,7 +488,7 @@ namespace Janus.Windows.TimeLine
             {
                 this.t_timer.Enabled = false;
                 // Mouse capture is released before the popup is torn down.
-                JanusSupportClass.SetCapture(this, false);
+                Utilities.SetCapture(this, false);
                 this.CatchNotDropped(cancel);
                 this.isDragging = false;
                 if (this.calendar != null)
@@ -540,7 +540,7 @@ namespace Janus.Windows.TimeLine
             base.Visible = true;
             // The mouse is captured so that moves and the release outside the popup still reach
             // this control.
-            JanusSupportClass.SetCapture(this, true);
+            Utilities.SetCapture(this, true);
         }
 
         protected override void OnPaint(PaintEventArgs pe)
@@ -590,7 +590,7 @@ namespace Janus.Windows.TimeLine
             foreBrushSelected.Dispose();
             foreBrushSelected = null;
             Pen borderPen = new Pen(this.selectedColor);
-            JanusSupportClass.DrawBorder(pe.Graphics, borderPen, base.ClientRectangle);
+            Utilities.DrawRectangleBorder(pe.Graphics, borderPen, base.ClientRectangle);
             borderPen.Dispose();
             borderPen = null;
             // Called once after the loop, following the brushes that styles handed out.

@@ -371,7 +371,7 @@ namespace Janus.Windows.TimeLine
 				if (this.VisualStyleAreas.ControlBorderStyle == Janus.Windows.TimeLine.VisualStyle.Office2003 || this.VisualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003)
 				{
 					Pen cloPen = new Pen(visualStyleCP.ColorSchemeNormal_OuterBorder);
-					rectangle = BorderPainter.PaintBorder(graphics, cloPen, rectangle);
+					rectangle = Utilities.DrawRectangleBorder(graphics, cloPen, rectangle);
 					cloPen.Dispose();
 					cloPen = null;
 				}
@@ -379,12 +379,12 @@ namespace Janus.Windows.TimeLine
 				{
 					// Two nested rings are drawn: the back color outside, then a light line inside
 					// the rectangle returned by the first call.
-					rectangle = BorderPainter.PaintBorder(graphics, visualStyleCP.GetBackColorNormal(), rectangle);
-					BorderPainter.PaintBorder(graphics, SystemPens.ControlLightLight, rectangle);
+					rectangle = Utilities.DrawRectangleBorder(graphics, visualStyleCP.GetBackColorNormal(), rectangle);
+					Utilities.DrawRectangleBorder(graphics, SystemPens.ControlLightLight, rectangle);
 				}
 			}
 			else
-				BorderPainter.PaintBorder(graphics, ScrollBarStyle, rectangle, borderStyle);
+				Utilities.DrawBorder(graphics, ScrollBarStyle, rectangle, borderStyle);
 		}
 
 		internal int Margin

@@ -148,7 +148,7 @@ namespace Janus.Windows.TimeLine
         private long lastClickTicks;
         private TimeLineItem lastClickedItem;
         private TimeLineItem editingItem;
-        private ItemTextEditor itemEditor;
+        private InPlaceCellEditControl itemEditor;
         private Point mouseDownLocation;
         private RowInfo focusedRow;
         private TimeLineItem focusedItem;
@@ -467,7 +467,7 @@ namespace Janus.Windows.TimeLine
             get
             {
                 if (itemEditor != null)
-                    return itemEditor.ip;
+                    return itemEditor.textBox;
                 return null;
             }
         }
@@ -488,10 +488,10 @@ namespace Janus.Windows.TimeLine
 
                     if (itemEditor != null)
                     {
-                        if (!useDefaultMenu && itemEditor.ip.ContextMenu == GetDefaultContextMenu())
-                            itemEditor.ip.ContextMenu = null;
+                        if (!useDefaultMenu && itemEditor.textBox.ContextMenu == GetDefaultContextMenu())
+                            itemEditor.textBox.ContextMenu = null;
                         else
-                            itemEditor.ip.ContextMenu = GetDefaultContextMenu();
+                            itemEditor.textBox.ContextMenu = GetDefaultContextMenu();
                     }
                 }
             }
@@ -714,7 +714,7 @@ namespace Janus.Windows.TimeLine
             {
                 case ControlSupportedFeature.DropDownCalendars:
                 case ControlSupportedFeature.Exports:
-                case ControlSupportedFeature.ImageLists:
+                case ControlSupportedFeature.ImageList:
                 case ControlSupportedFeature.Layouts:
                 case ControlSupportedFeature.LayoutsVisualEditor:
                 case ControlSupportedFeature.RootFieldOwnerVisualEditor:
@@ -760,7 +760,7 @@ namespace Janus.Windows.TimeLine
             switch (feature)
             {
                 case FieldOwnerSupportedFeature.DropDownCalendars:
-                case FieldOwnerSupportedFeature.FilterConditions:
+                case FieldOwnerSupportedFeature.FilterCondition:
                 case FieldOwnerSupportedFeature.FormatConditions:
                 case FieldOwnerSupportedFeature.GroupHeaderTotals:
                 case FieldOwnerSupportedFeature.Groups:
@@ -1341,26 +1341,26 @@ namespace Janus.Windows.TimeLine
 
                     if (AllowEdit && this.t(this.editingItem))
                     {
-                        this.itemEditor = new ItemTextEditor(this, this.editingItem, this.useDefaultMenu);
+                        this.itemEditor = new InPlaceCellEditControl(this, this.editingItem, this.useDefaultMenu);
                         this.Controls.Add(itemEditor);
 
                         Rectangle rect = this.editingItem.akf;
                         rect = RectangleHelper.a(rect);
                         // The editor is clipped to the client area. Example: a left gutter of 50
                         // and an item starting at 20 give a delta of 30, so the width shrinks by
-                        // 30 and X becomes 50. The it and iu flags record which edge was cut.
+                        // 30 and X becomes 50. showLeftBorder and showRightBorder record which edge was cut.
                         int leftGutter = this.f(this.ClientRectangle.Left);
                         if (rect.X < leftGutter)
                         {
                             int majorDelta = leftGutter - rect.X;
-                            this.itemEditor.it = false;
+                            this.itemEditor.showLeftBorder = false;
                             rect.Width -= majorDelta;
                             rect.X = leftGutter;
                         }
                         if (rect.Right > this.ClientRectangle.Right)
                         {
                             int minorDelta = rect.Right - this.ClientRectangle.Right;
-                            this.itemEditor.iu = false;
+                            this.itemEditor.showRightBorder = false;
                             rect.Width -= minorDelta;
                         }
                         itemEditor.Bounds = rect;

@@ -884,7 +884,7 @@ namespace Janus.Windows.TimeLine
 
 		JanusFormatMode IJanusField.FormatMode
 		{
-			get { return JanusFormatMode.None; }
+			get { return JanusFormatMode.Default; }
 			set { throw new NotSupportedException(); }
 		}
 

@@ -1608,11 +1608,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.backColorAlphaMode.Convert();
+                return EnumConverter.Convert(this.backColorAlphaMode);
             }
             set
             {
-                this.BackColorAlphaMode = value.Convert();
+                this.BackColorAlphaMode = EnumConverter.Convert(value);
             }
         }
 
@@ -1620,11 +1620,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.BackgroundGradientMode.Convert();
+                return EnumConverter.Convert(this.BackgroundGradientMode);
             }
             set
             {
-                this.BackgroundGradientMode = value.Convert();
+                this.BackgroundGradientMode = EnumConverter.Convert(value);
             }
         }
 
@@ -1632,11 +1632,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.fontBold.Convert();
+                return EnumConverter.Convert(this.fontBold);
             }
             set
             {
-                this.FontBold = value.Convert();
+                this.FontBold = EnumConverter.Convert(value);
             }
         }
 
@@ -1644,11 +1644,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.fontItalic.Convert();
+                return EnumConverter.Convert(this.fontItalic);
             }
             set
             {
-                this.FontItalic = value.Convert();
+                this.FontItalic = EnumConverter.Convert(value);
             }
         }
 
@@ -1656,11 +1656,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.fontUnderline.Convert();
+                return EnumConverter.Convert(this.fontUnderline);
             }
             set
             {
-                this.FontUnderline = value.Convert();
+                this.FontUnderline = EnumConverter.Convert(value);
             }
         }
 
@@ -1668,11 +1668,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.fontStrikeout.Convert();
+                return EnumConverter.Convert(this.fontStrikeout);
             }
             set
             {
-                this.FontStrikeout = value.Convert();
+                this.FontStrikeout = EnumConverter.Convert(value);
             }
         }
         Font IJanusFormatStyle.Font
@@ -1715,11 +1715,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.backgroundImageDrawMode.Convert();
+                return EnumConverter.Convert(this.backgroundImageDrawMode);
             }
             set
             {
-                this.BackgroundImageDrawMode = value.Convert();
+                this.BackgroundImageDrawMode = EnumConverter.Convert(value);
             }
         }
 
@@ -1727,11 +1727,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.foreColorAlphaMode.Convert();
+                return EnumConverter.Convert(this.foreColorAlphaMode);
             }
             set
             {
-                this.ForeColorAlphaMode = value.Convert();
+                this.ForeColorAlphaMode = EnumConverter.Convert(value);
             }
         }
 

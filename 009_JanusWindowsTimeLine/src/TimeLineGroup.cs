@@ -427,11 +427,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumMapper.Map(this.GroupFormatMode);
+				return EnumConverter.Convert(this.GroupFormatMode);
 			}
 			set
 			{
-				this.GroupFormatMode = EnumMapper.Map(value);
+				this.GroupFormatMode = EnumConverter.Convert(value);
 			}
 		}
 		string IJanusGroup.FormatString
@@ -449,11 +449,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumMapper.Map(this.GroupInterval);
+				return EnumConverter.Convert(this.GroupInterval);
 			}
 			set
 			{
-				this.GroupInterval = EnumMapper.Map(value);
+				this.GroupInterval = EnumConverter.Convert(value);
 			}
 		}
 		IJanusFieldOwner IJanusGroup.Owner
@@ -467,11 +467,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumMapper.Map(this.SortOrder);
+				return EnumConverter.Convert(this.SortOrder);
 			}
 			set
 			{
-				this.SortOrder = EnumMapper.Map(value);
+				this.SortOrder = EnumConverter.Convert(value);
 			}
 		}
 		bool IJanusGroup.Supports(JanusGroupInterval groupInterval)

@@ -7,10 +7,10 @@ namespace Janus.Windows.TimeLine.Design
 {
 	internal class FilterConditionDesigner : System.Windows.Forms.Form
 	{
-		private FilterConditionEditControl conditionControl;
+		private FilterConditionControl conditionControl;
 		private System.Windows.Forms.Button btnOk;
 		private System.Windows.Forms.Button btnCancel;
-		private TimeLineBase m_TimeLineBase;
+		private JNSAA m_TimeLineBase;
 		private System.ComponentModel.Container components = null;
 
 		internal FilterConditionDesigner()
@@ -40,7 +40,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// </summary>
 		private void InitializeComponent()
 		{
-		    this.conditionControl = new FilterConditionEditControl();
+		    this.conditionControl = new FilterConditionControl();
 		    this.btnOk = new System.Windows.Forms.Button();
 		    this.btnCancel = new System.Windows.Forms.Button();
 		    this.SuspendLayout();
@@ -113,7 +113,7 @@ namespace Janus.Windows.TimeLine.Design
 		    conditionControl.SetValue(value);
 		}
 
-		internal TimeLineBase GetTimeLine()
+		internal JNSAA GetTimeLine()
 		{
 		    return m_TimeLineBase;
 		}
@@ -121,7 +121,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// <summary>
 		/// Passing null also clears the timeline in the edit control.
 		/// </summary>
-		internal void SetTimeLine(TimeLineBase value)
+		internal void SetTimeLine(JNSAA value)
 		{
 		    m_TimeLineBase = value;
 		    if (m_TimeLineBase != null)

@@ -17,8 +17,8 @@ namespace Janus.Windows.TimeLine.Internal
         }
 
         /// <summary>
-        /// Maps a common aggregate function to the TimeLine one; StDev becomes StdDeviation, and
-        /// any value not listed falls back to None.
+        /// Maps a common aggregate function to the TimeLine one; any value not listed falls back
+        /// to None.
         /// </summary>
         internal static Janus.Windows.TimeLine.AggregateFunction Convert(Janus.Windows.Common.JanusAggregateFunction value)
         {
@@ -34,9 +34,7 @@ namespace Janus.Windows.TimeLine.Internal
                     return Janus.Windows.TimeLine.AggregateFunction.Min;
                 case Janus.Windows.Common.JanusAggregateFunction.None:
                     return Janus.Windows.TimeLine.AggregateFunction.None;
-                // The two enums spell this member differently, so it is mapped by hand rather than
-                // by name.
-                case Janus.Windows.Common.JanusAggregateFunction.StDev:
+                case Janus.Windows.Common.JanusAggregateFunction.StdDeviation:
                     return Janus.Windows.TimeLine.AggregateFunction.StdDeviation;
                 case Janus.Windows.Common.JanusAggregateFunction.Sum:
                     return Janus.Windows.TimeLine.AggregateFunction.Sum;
@@ -50,8 +48,7 @@ namespace Janus.Windows.TimeLine.Internal
         }
 
         /// <summary>
-        /// Reverse of the overload above; StdDeviation becomes StDev and unlisted values fall back
-        /// to None, so a round trip keeps every listed member.
+        /// Reverse of the overload above; unlisted values fall back to None, so a round trip keeps every listed member.
         /// </summary>
         internal static Janus.Windows.Common.JanusAggregateFunction Convert(Janus.Windows.TimeLine.AggregateFunction value)
         {
@@ -67,10 +64,8 @@ namespace Janus.Windows.TimeLine.Internal
                     return Janus.Windows.Common.JanusAggregateFunction.Min;
                 case Janus.Windows.TimeLine.AggregateFunction.None:
                     return Janus.Windows.Common.JanusAggregateFunction.None;
-                // The name differs between the two enums here, the same as in the opposite
-                // direction.
                 case Janus.Windows.TimeLine.AggregateFunction.StdDeviation:
-                    return Janus.Windows.Common.JanusAggregateFunction.StDev;
+                    return Janus.Windows.Common.JanusAggregateFunction.StdDeviation;
                 case Janus.Windows.TimeLine.AggregateFunction.Sum:
                     return Janus.Windows.Common.JanusAggregateFunction.Sum;
                 case Janus.Windows.TimeLine.AggregateFunction.ValueCount:
@@ -124,13 +119,13 @@ namespace Janus.Windows.TimeLine.Internal
             switch (value)
             {
                 case Janus.Windows.TimeLine.FormatMode.UseDefault:
-                    return Janus.Windows.Common.JanusFormatMode.UseDefault;
+                    return Janus.Windows.Common.JanusFormatMode.Default;
                 case Janus.Windows.TimeLine.FormatMode.UseIFormattable:
                     return Janus.Windows.Common.JanusFormatMode.UseIFormattable;
                 case Janus.Windows.TimeLine.FormatMode.UseStringFormat:
                     return Janus.Windows.Common.JanusFormatMode.UseStringFormat;
                 default:
-                    return Janus.Windows.Common.JanusFormatMode.UseDefault;
+                    return Janus.Windows.Common.JanusFormatMode.Default;
             }
         }
 
@@ -211,7 +206,7 @@ namespace Janus.Windows.TimeLine.Internal
         {
             switch (value)
             {
-                case Janus.Windows.Common.JanusFormatMode.UseDefault:
+                case Janus.Windows.Common.JanusFormatMode.Default:
                     return Janus.Windows.TimeLine.FormatMode.UseDefault;
                 case Janus.Windows.Common.JanusFormatMode.UseIFormattable:
                     return Janus.Windows.TimeLine.FormatMode.UseIFormattable;
@@ -290,9 +285,9 @@ namespace Janus.Windows.TimeLine.Internal
                 // The negated operators are named NotIsEmpty and NotIsNull here but IsNotEmpty and
                 // IsNotNull in the common library.
                 case Janus.Windows.TimeLine.ConditionOperator.NotIsEmpty:
-                    return Janus.Windows.Common.JanusConditionOperator.IsNotEmpty;
+                    return Janus.Windows.Common.JanusConditionOperator.NotIsEmpty;
                 case Janus.Windows.TimeLine.ConditionOperator.NotIsNull:
-                    return Janus.Windows.Common.JanusConditionOperator.IsNotNull;
+                    return Janus.Windows.Common.JanusConditionOperator.NotIsNull;
                 // Equal takes this branch along with every unlisted value.
                 default:
                     return Janus.Windows.Common.JanusConditionOperator.Equal;
@@ -335,9 +330,9 @@ namespace Janus.Windows.TimeLine.Internal
                     return Janus.Windows.TimeLine.ConditionOperator.IsNull;
                 // The common IsNotEmpty and IsNotNull map back to this library's NotIsEmpty and
                 // NotIsNull.
-                case Janus.Windows.Common.JanusConditionOperator.IsNotEmpty:
+                case Janus.Windows.Common.JanusConditionOperator.NotIsEmpty:
                     return Janus.Windows.TimeLine.ConditionOperator.NotIsEmpty;
-                case Janus.Windows.Common.JanusConditionOperator.IsNotNull:
+                case Janus.Windows.Common.JanusConditionOperator.NotIsNull:
                     return Janus.Windows.TimeLine.ConditionOperator.NotIsNull;
                 default:
                     return Janus.Windows.TimeLine.ConditionOperator.Equal;
@@ -476,14 +471,13 @@ namespace Janus.Windows.TimeLine.Internal
                     return Janus.Windows.Common.JanusBackgroundImageDrawMode.Stretch;
                 case Janus.Windows.TimeLine.BackgroundImageDrawMode.Tile:
                     return Janus.Windows.Common.JanusBackgroundImageDrawMode.Tile;
-                // The fallback name differs by direction: Default going out, Empty coming back.
                 default:
-                    return Janus.Windows.Common.JanusBackgroundImageDrawMode.Default;
+                    return Janus.Windows.Common.JanusBackgroundImageDrawMode.Empty;
             }
         }
 
         /// <summary>
-        /// Reverse draw-mode mapping; the common Default and other unlisted values become Empty, so
+        /// Reverse draw-mode mapping; Empty and other unlisted values become Empty, so
         /// Empty maps out and back unchanged.
         /// </summary>
         internal static Janus.Windows.TimeLine.BackgroundImageDrawMode Convert(Janus.Windows.Common.JanusBackgroundImageDrawMode value)
