@@ -460,7 +460,7 @@ CREATE TABLE [dbo].[tblAmort] (
 GO
 
 CREATE TABLE [dbo].[tblAppointmentCategories] (
-	[AppointmentCategoryUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[AppointmentCategoryUC] int NOT NULL PRIMARY KEY,
 	[CategoryName] varchar(255) NULL,
 	[Description] varchar(100) NULL
 )
@@ -1193,7 +1193,7 @@ CREATE TABLE [dbo].[tblImportBatchRelatedTeam] (
 GO
 
 CREATE TABLE [dbo].[tblIncomeTypes] (
-	[IncomeTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[IncomeTypeUC] int NOT NULL PRIMARY KEY,
 	[IncomeTypeName] varchar(255) NULL
 )
 GO
@@ -1264,7 +1264,7 @@ CREATE TABLE [dbo].[tblLicense] (
 GO
 
 CREATE TABLE [dbo].[tblLoanTypes] (
-	[LoanTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[LoanTypeUC] int NOT NULL PRIMARY KEY,
 	[LoanTypeDescription] varchar(255) NULL
 )
 GO
