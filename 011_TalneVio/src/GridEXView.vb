@@ -40,6 +40,14 @@ Public Class GridEXView
         If TalneVioApp.MainForm IsNot Nothing Then TalneVioApp.MainForm.EnableCommands()
     End Sub
 
+    ''' <summary>
+    ''' Binds the grid again to the view's data (the folder's DataProvider), same table.
+    ''' </summary>
+    Public Overrides Sub RefreshGrid()
+        GridEX.SetDataBinding(DataSource, GridEX.DataMember)
+        GridEX.Refetch()
+    End Sub
+
     Public Overrides ReadOnly Property ItemCount() As Integer
         Get
             Return GridEX.RowCount

@@ -414,7 +414,7 @@ Public Class TalneVioApp
             mApplication.mMainForm = My.Forms.MainForm
             mApplication.AppMainForm = mApplication.mMainForm
             Dim edition As String
-            If GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) And GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
+            If Misc.GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) And Misc.GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 edition = "Team Edition"
             Else
                 If clsSYSATRAGlobal.SoftwareLevel = 1 Then   'Basic
