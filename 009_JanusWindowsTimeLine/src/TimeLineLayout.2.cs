@@ -601,7 +601,7 @@ namespace Janus.Windows.TimeLine
 				_showAboutBox = new System.Collections.ArrayList();
 
 			JNSD tmp = new JNSD();
-			tmp.BuildDesignedFile(b.a("ᒽᓑᓒᓜᒉᓊᓙᓙᓕᓒᓌᓊᓝᓒᓘᓗᒉᓒᓜᒉᓞᓜᓒᓗᓐᒉᓊᓗᒉᓞᓗᓊᓞᓝᓑᓘᓛᓒᓣᓎᓍᒉᓌᓘᓙᓢᒉᓘᓏᒉᒳᓊᓗᓞᓜᒉ") + type.Name + b.a("ᒉᓌᓘᓗᓝᓛᓘᓕᒗ"));
+			tmp.a(b.a("ᒽᓑᓒᓜᒉᓊᓙᓙᓕᓒᓌᓊᓝᓒᓘᓗᒉᓒᓜᒉᓞᓜᓒᓗᓐᒉᓊᓗᒉᓞᓗᓊᓞᓝᓑᓘᓛᓒᓣᓎᓍᒉᓌᓘᓙᓢᒉᓘᓏᒉᒳᓊᓗᓞᓜᒉ") + type.Name + b.a("ᒉᓌᓘᓗᓝᓛᓘᓕᒗ"));
 			_showAboutBox.Add(type);
 		}
 
@@ -688,7 +688,7 @@ namespace Janus.Windows.TimeLine
 						else if (license.Provider.DetFlag)
 						{
                             JNSD jns = new JNSD();
-							jns.BuildDesignedFile(license.Provider.ExpiredText);
+							jns.a(license.Provider.ExpiredText);
 						}
 					}
 					else if (!license.Provider.IsValid || license.Provider.Expiration)

@@ -50,7 +50,7 @@ namespace Janus.Windows.TimeLine.Design
 			// A null result hides the licence panel and shows the registration panel. The client
 			// area shrinks by the hidden panel's height, so 288 becomes 213 with the designer size
 			// of 75.
-			TimeLineLicenseProvider.au licenseInfo = timeLine.a();
+			TimeLineLicenseProvider.LicenseParser licenseInfo = timeLine.GetLicenseInfo();
 			if(licenseInfo==null)
 			{
 				panelLicenseInfo.Visible = false;
@@ -65,7 +65,7 @@ namespace Janus.Windows.TimeLine.Design
 				// Here the registration panel is hidden instead, and its designer height of 95 is
 				// taken off, so 288 becomes 193.
 				panelLicenseInfo.Visible = true;
-				licenseInfoLabel.Text = licenseInfo.b();
+				licenseInfoLabel.Text = licenseInfo.ExpiredText;
 				panelBottomLic.Visible = false;
 				Size clientSize = base.ClientSize;
 				clientSize.Height -= panelBottomLic.Height;

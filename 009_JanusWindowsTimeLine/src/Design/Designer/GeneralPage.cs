@@ -21,7 +21,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         private TreeView tvTree;
         private TimeLine fpvTimeLine;
         private object currentObject;
-        private IObjectDesigner objectDesigner = null;
+        private ICollectionPage objectDesigner = null;
         private static object selectTabEvent = new object();
 
         internal GeneralPage()
@@ -494,7 +494,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             return null;
         }
 
-        private IObjectDesigner ObjectDesigner
+        private ICollectionPage ObjectDesigner
         {
             get { return objectDesigner; }
             set
