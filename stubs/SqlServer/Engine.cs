@@ -70,8 +70,9 @@ namespace SqlServerStub
             conn = c; colCache.Clear();
             Database = Path.GetFileNameWithoutExtension(path);
             NonQuery("PRAGMA busy_timeout=10000; CREATE TABLE IF NOT EXISTS __procs (name TEXT PRIMARY KEY COLLATE NOCASE, text TEXT); " +
+                "CREATE TABLE IF NOT EXISTS __views (name TEXT PRIMARY KEY COLLATE NOCASE, types TEXT); " +
                 "CREATE TEMP VIEW sysobjects AS SELECT name, rowid AS id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS xtype, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type, 1 AS uid " +
-                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name <> '__procs' UNION ALL SELECT name, 1000000 + rowid, 'P', 'P', 1 FROM main.__procs; " +
+                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT IN ('__procs', '__views') UNION ALL SELECT name, 1000000 + rowid, 'P', 'P', 1 FROM main.__procs; " +
                 "CREATE TEMP TABLE sysdatabases (name TEXT COLLATE NOCASE, dbid INTEGER, filename TEXT)", null);
         }
 
@@ -136,6 +137,14 @@ namespace SqlServerStub
                     }
             }
             if (r.Count == 0) r = null;
+            else if (r.Any(c => c.Type == ""))
+                using (var cmd = conn.CreateCommand())
+                {
+                    // a view's expression columns: the types its CREATE VIEW worked out
+                    cmd.CommandText = "SELECT types FROM " + schema + ".__views WHERE name = $n"; cmd.Parameters.AddWithValue("$n", name);
+                    var types = ((cmd.ExecuteScalar() as string) ?? "").Split('|');
+                    if (types.Length == r.Count) for (int i = 0; i < r.Count; i++) if (r[i].Type == "" && types[i] != "") r[i].Type = types[i];
+                }
             if (r != null) colCache[table] = r;
             return r;
         }
@@ -507,6 +516,7 @@ namespace SqlServerStub
                 case "view":
                     if (s.Flag) NonQuery("DROP VIEW IF EXISTS " + Parser.Q(s.Name), null);
                     NonQuery("CREATE VIEW " + Parser.Q(s.Name) + " AS " + s.Sql, null);
+                    NonQuery("INSERT OR REPLACE INTO __views (name, types) VALUES ($n, $t)", new Dictionary<string, object> { { "$n", s.Name }, { "$t", string.Join("|", s.Types.Select(x => x ?? "")) } });
                     colCache.Clear();
                     return;
                 case "unsupported": throw new SqlError(40000, "CREATE FUNCTION and CREATE TRIGGER are not supported by this server.");

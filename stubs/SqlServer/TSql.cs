@@ -448,7 +448,9 @@ namespace SqlServerStub
                     if (AcceptOp("(")) throw new SqlError(40000, "View column lists are not supported by this server.");
                     if (Accept("WITH")) { do p++; while (AcceptOp(",")); }
                     Expect("AS");
-                    var q = Query(); s.Sql = q; s.Vars = vars;
+                    var types = new List<string>(); string into;
+                    s.Sql = Query(types, null, out into); s.Vars = vars;
+                    s.Types = types.Select(ResolveType).ToList();
                     Accept("WITH"); Accept("CHECK"); Accept("OPTION");
                 }
                 else if (what == "PROCEDURE") { s.Text = ProcText(name); p = t.Count - 1; }
@@ -675,7 +677,7 @@ namespace SqlServerStub
                 s.Sql = "CREATE " + (temp ? "TEMP " : "") + "TABLE " + Q(into) + " AS " + s.Sql;
             }
             if (assign.Any(a => a != null)) { s.Assign = assign; s.Kind = "assign"; }
-            s.Types = types; s.Vars = vars;
+            s.Types = types.Select(x => x == "*" ? x : ResolveType(x)).ToList(); s.Vars = vars;
             return s;
         }
 

@@ -72,6 +72,54 @@ namespace SqlServerStub.Tests
         }
 
         [Fact]
+        public void ProcedureTextIsInterpretedAtExec()
+        {
+            using (var c = Open(NewDatabase()))
+            {
+                Exec(c, "CREATE TABLE tblN (N int NULL)");
+                Exec(c, "CREATE PROCEDURE usp_Fill @Upto int, @Msg varchar(100) OUTPUT AS\r\nSET NOCOUNT ON\r\nDECLARE @i int\r\nSET @i = 0\r\n" +
+                        "CREATE TABLE #t (N int)\r\nWHILE @i < @Upto BEGIN SET @i = @i + 1 IF @i = 2 CONTINUE INSERT INTO #t VALUES (@i) END\r\n" +
+                        "INSERT INTO tblN SELECT N FROM #t\r\nSELECT @Msg = 'rows ' + CAST(COUNT(*) AS varchar(10)) FROM tblN\r\n" +
+                        "BEGIN TRY EXEC ('SELECT * FROM tblNone') END TRY BEGIN CATCH SET @Msg = @Msg + ', ' + ERROR_MESSAGE() END CATCH\r\nRETURN @i");
+                using (var cmd = new SqlCommand("DECLARE @m varchar(100), @rc int EXEC @rc = dbo.usp_Fill 3, @m OUTPUT SELECT @m, @rc, " +
+                                                "(SELECT COUNT(*) FROM sysobjects WHERE name LIKE '#%')", c))
+                using (var rd = cmd.ExecuteReader())
+                {
+                    Assert.True(rd.Read());
+                    Assert.Equal("rows 2, Invalid object name 'tblNone'.", rd.GetString(0));
+                    Assert.Equal(3, rd.GetInt32(1));
+                    Assert.Equal(0, rd.GetInt32(2));
+                }
+                var e = Assert.Throws<SqlException>(() => Exec(c, "EXEC usp_Fill"));
+                Assert.Equal("Procedure or function 'usp_Fill' expects parameter '@Upto', which was not supplied.", e.Errors[0].Message);
+            }
+        }
+
+        [Fact]
+        public void FillSchemaGivesKeysAndTypes()
+        {
+            using (var c = Open(NewDatabase()))
+            {
+                Exec(c, "CREATE TABLE tblP ([PUC] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [Price] [decimal](18, 2) NULL, [Listed] [datetime] NULL)");
+                Exec(c, "CREATE VIEW vwP AS SELECT PUC, Price * 2 AS Twice, DATEADD(month, 1, Listed) AS Due FROM dbo.tblP");
+                Exec(c, "INSERT INTO tblP (Price, Listed) VALUES (10.25, '12/14/2026')");
+                var ds = new DataSet();
+                var da = new SqlDataAdapter("SELECT * FROM tblP WHERE Listed >= '2026-12-14'", c);
+                da.FillSchema(ds, SchemaType.Source, "P");
+                da.Fill(ds, "P");
+                var t = ds.Tables["P"];
+                Assert.Equal("PUC", t.PrimaryKey[0].ColumnName);
+                Assert.True(t.Columns["PUC"].AutoIncrement);
+                Assert.Equal(1, t.Rows.Count);
+                Assert.Equal(10.25m, t.Rows.Find(1)["Price"]);
+                var v = new DataTable();
+                new SqlDataAdapter("SELECT Twice, Due FROM vwP", c).Fill(v);
+                Assert.Equal(20.5m, v.Rows[0]["Twice"]);
+                Assert.Equal(new DateTime(2027, 1, 14), v.Rows[0]["Due"]);
+            }
+        }
+
+        [Fact]
         public void BadStatementGivesServerMessage()
         {
             using (var c = Open("master"))
