@@ -328,7 +328,7 @@ Public Class SRToSRExportForm
     Private Sub SRToSRExportForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         System.Diagnostics.Process.Start(Global.FenriLio.Functions.App.GetAppPath() & "TalneVio.exe")
         Global.TalneVio.TalneVioApp.MainForm.Close()
-        Global.TalneVio.TalneVioApp.Instance.EndApplication()
+        Global.TalneVio.TalneVioApp.ab.EndApplication()
     End Sub
 
 #End Region

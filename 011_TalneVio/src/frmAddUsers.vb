@@ -197,7 +197,7 @@ Public Class frmAddUsers
             Dim appPath As String = FenriLio.Functions.App.GetAppPath() & "TalneVio.exe"
             Process.Start(appPath)
             TalneVioApp.MainForm.Close()
-            TalneVioApp.App.EndApplication()
+            TalneVioApp.ab.EndApplication()
 
         End If
     End Sub

@@ -263,11 +263,11 @@ Partial Public Class frmStartup
             pnManualActivation.Visible = False
             ' Outside trial mode, setup continues to company info. In trial mode, the trial flags
             ' are cleared first, so trial mode ends whether or not the data is erased.
-            If Not CBool(TalneVioApp.ABVars.demoFlag) Then
+            If Not CBool(TalneVioApp.ab.demoFlag) Then
                 checkForCompanyInfoAndShowCompanyInfo()
 
             Else
-                TalneVioApp.ABVars.demoFlag = False
+                TalneVioApp.ab.demoFlag = False
                 FenriLio.PublicVariables.demo = False
                 Me.Close()
                 Dim response As MsgBoxResult

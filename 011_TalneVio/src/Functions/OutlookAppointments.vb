@@ -1002,7 +1002,7 @@ Namespace [Global].Functions
 
             ' This stays True for the whole add and is cleared at the end. There is no Try here,
             ' so an exception leaves it True and passes to the caller's handler.
-            TalneVioApp.AppointmentBook.SavingAppointment = True
+            TalneVioApp.ab.SavingAppointment = True
 
             'originally tried to put this stuff into a function so it could easily be called both for adding from the
             'toolbar but I wasn't able to get the repeating from the schedule appointment
@@ -1142,7 +1142,7 @@ Namespace [Global].Functions
             ' so the export pass skips it.
             BLAppointment.UpdateAppointmentSynchFlag(objAppointment.AppointmentsUC)
             BLAppointment.UpdateAppointmentSavedInOutlookFlag(objAppointment.AppointmentsUC)
-            TalneVioApp.AppointmentBook.SavingAppointment = False
+            TalneVioApp.ab.SavingAppointment = False
 
             ' The caller writes this value into the Outlook item's TalneVioID property.
             AddAppointmentToSRDBAndCalendar = objAppointment.AppointmentsUC
