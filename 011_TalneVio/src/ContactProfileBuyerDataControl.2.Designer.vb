@@ -1051,4 +1051,42 @@ Partial Class ContactProfileBuyerDataControl
 
     End Sub
 
+    Friend WithEvents BasePanel As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents cmbInvestmentType As SRCustomControls.SRUIComboBox
+    Friend WithEvents framePropertyTypes As System.Windows.Forms.GroupBox
+    Friend WithEvents frameStyleofHome As System.Windows.Forms.GroupBox
+    Friend WithEvents gbCommercial As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbResidential As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gexCities As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexNeighborhoods As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexPropertyTypes As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexStates As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpNotes As System.Windows.Forms.GroupBox
+    Friend WithEvents grpPropertyType As System.Windows.Forms.GroupBox
+    Friend WithEvents grpResidentialInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents SrLabel10 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel11 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel12 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel13 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel14 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel15 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel4 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel5 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel6 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel7 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel9 As System.Windows.Forms.Label
+    Friend WithEvents txtBathsFrom As SRCustomControls.SRTextBoxDecimal
+    Friend WithEvents txtBathsTo As SRCustomControls.SRTextBoxDecimal
+    Friend WithEvents txtBedsFrom As SRCustomControls.SRTextBoxDecimal
+    Friend WithEvents txtBedsTo As SRCustomControls.SRTextBoxDecimal
+    Friend WithEvents txtMinCashOnCash As SRCustomControls.SRTextBoxDecimal
+    Friend WithEvents txtNotes As SRCustomControls.SRTextBox
+    Friend WithEvents txtNumFamiliesFrom As SRCustomControls.SRTextBoxNumber
+    Friend WithEvents txtNumFamiliesTo As SRCustomControls.SRTextBoxNumber
+    Friend WithEvents txtUnitsFrom As SRCustomControls.SRTextBoxNumber
+    Friend WithEvents txtUnitsTo As SRCustomControls.SRTextBoxNumber
+    Private components As System.ComponentModel.IContainer
 End Class

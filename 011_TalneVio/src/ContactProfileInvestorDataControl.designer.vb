@@ -1133,4 +1133,50 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
+    Friend WithEvents BasePanel As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents cmdCalc As SRCustomControls.SRButton
+    Friend WithEvents framePropertyTypes As System.Windows.Forms.GroupBox
+    Friend WithEvents frameStyleofHome As System.Windows.Forms.GroupBox
+    Friend WithEvents gb1031 As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbCommercial As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbExtraPrice As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbPrice As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbResidential As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gbSqFt As Janus.Windows.EditControls.UIGroupBox
+    Friend WithEvents gexCities As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexNeighborhoods As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexPropertyTypes As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexStates As Janus.Windows.GridEX.GridEX
+    Friend WithEvents gexStylesOfHome As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpNotes As System.Windows.Forms.GroupBox
+    Friend WithEvents grpPropertyType As System.Windows.Forms.GroupBox
+    Friend WithEvents grpResidentialInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lbl1031Amount As System.Windows.Forms.Label
+    Friend WithEvents SrLabel1 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel10 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel11 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel12 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel13 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel14 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel15 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel16 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel17 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel18 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel19 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel2 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel3 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel4 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel41 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel5 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel51 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel52 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel53 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel6 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel7 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel8 As System.Windows.Forms.Label
+    Friend WithEvents SrLabel9 As System.Windows.Forms.Label
+    Private components As System.ComponentModel.IContainer
 End Class
