@@ -98,10 +98,10 @@ namespace Janus.Windows.TimeLine
 							return;
 						}
 
-						// When row.b() is less than base.n().h(), row.b() is passed to base.n().e.
-						if ( row.b() < base.n().h() )
+						// When row.b() is less than base.VScroll.Value, base.VScroll.Value is set to row.b().
+						if ( row.b() < base.VScroll.Value )
 						{
-							base.n().e(row.b());
+							base.VScroll.Value = row.b();
 						}
 					}
 

@@ -1056,8 +1056,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = (120 + numOfIntervals / 2) * 11;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
 					if (upperDateMiddle != yg)
@@ -1071,8 +1071,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = (120 + numOfIntervals / 2) * 11;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
 					if (upperDateMiddle != yg)
@@ -1088,8 +1088,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = (77 + numOfIntervals / 2) * 11;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / yh, he);
 					if (upperDateMiddle != yg)
@@ -1105,8 +1105,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = 12 + numOfIntervals / 2;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / yh, he);
 
@@ -1122,8 +1122,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = (23 + numOfIntervals / 2) * 11;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / yh, he);
 					abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
@@ -1135,8 +1135,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = 12 + numOfIntervals / 2;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, he);
 					if (upperDateMiddle.Year != yg.Year)
@@ -1156,8 +1156,8 @@ namespace Janus.Windows.TimeLine
 					if (he == -1)
 					{
 						he = (41 + numOfIntervals / 2) * 11;
-						base.m().c(11);
-						base.m().g(11);
+						base.HScroll.c(11);
+						base.HScroll.g(11);
 					}
 					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / yh, he);
 					if (upperDateMiddle != yg)

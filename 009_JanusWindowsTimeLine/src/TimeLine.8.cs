@@ -314,8 +314,8 @@ namespace Janus.Windows.TimeLine
 
                     // he is resynced to the horizontal bar after the date moves, so a later
                     // ThumbTrack does not apply the same distance again.
-                    base.m().p();
-                    this.he = base.m().h();
+                    base.HScroll.p();
+                    this.he = base.HScroll.Value;
                 }
             }
         }
@@ -329,9 +329,9 @@ namespace Janus.Windows.TimeLine
         {
 			get
             {
-                if (base.n() != null)
+                if (base.VScroll != null)
                 {
-                    return base.n().h();
+                    return base.VScroll.Value;
                 }
                 return 0;
             }
@@ -339,7 +339,7 @@ namespace Janus.Windows.TimeLine
             {
 				// Pending rebuilds are flushed first so that the new position refers to current
 				// rows.
-				if (base.n() != null)
+				if (base.VScroll != null)
 				{
 					try
 					{
@@ -377,7 +377,7 @@ namespace Janus.Windows.TimeLine
 					}
 					// This line is outside the try, so the position is set even if the flush
 					// failed.
-					base.n().e(value);
+					base.VScroll.Value = value;
 				}
 			}
 		}
@@ -395,12 +395,12 @@ namespace Janus.Windows.TimeLine
         /// </remarks>
         public void ScrollUp(int steps)
         {
-            // base.n() must not be null here. With a hidden bar the call does nothing, and
+            // base.VScroll must not be null here. With a hidden bar the call does nothing, and
             // negative steps scroll the other way.
-            if (base.n().Visible)
+            if (base.VScroll.Visible)
             {
-                JNSAJ vscrollInternal = base.n();
-                vscrollInternal.e(vscrollInternal.h() - steps);
+                ScrollBarControl vscrollInternal = base.VScroll;
+                vscrollInternal.Value = vscrollInternal.Value - steps;
             }
         }
 
@@ -418,10 +418,10 @@ namespace Janus.Windows.TimeLine
         /// </remarks>
         public void ScrollDown(int steps)
         {
-            if (base.n().Visible)
+            if (base.VScroll.Visible)
             {
-                JNSAJ vscrollInternal = base.n();
-                vscrollInternal.e(vscrollInternal.h() + steps);
+                ScrollBarControl vscrollInternal = base.VScroll;
+                vscrollInternal.Value = vscrollInternal.Value + steps;
             }
         }
 
@@ -440,12 +440,12 @@ namespace Janus.Windows.TimeLine
         /// </remarks>
         public void ScrollRight(int steps)
         {
-			if (base.m().Visible)
+			if (base.HScroll.Visible)
 			{
-				JNSAJ home = base.m();
-				home.e(home.h() + steps);
+				ScrollBarControl home = base.HScroll;
+				home.Value = home.Value + steps;
 
-				// The ThumbTrack branch of OnHorizontalScroll takes base.m().h() minus he as its
+				// The ThumbTrack branch of OnHorizontalScroll takes base.HScroll.Value minus he as its
 				// step count, so he is adjusted before the call.
 				this.he -= steps;
                 this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
@@ -466,10 +466,10 @@ namespace Janus.Windows.TimeLine
         /// </remarks>
         public void ScrollLeft(int steps)
         {
-			if (base.m().Visible)
+			if (base.HScroll.Visible)
 			{
-				JNSAJ home = base.m();
-				home.e(home.h() - steps);
+				ScrollBarControl home = base.HScroll;
+				home.Value = home.Value - steps;
 
 				this.he += steps;
                 this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
@@ -492,7 +492,7 @@ namespace Janus.Windows.TimeLine
 						case 8:
 						case 12:
 	                        {
-	                            base.m().f(this.he);
+	                            base.HScroll.f(this.he);
 	                            return;
 	                        }
 					}
@@ -503,7 +503,7 @@ namespace Janus.Windows.TimeLine
 	                    row = this.aeo.b();
 	                }
 
-	                base.n().f(row);
+	                base.VScroll.f(row);
 					return;
 				}
 
@@ -515,17 +515,17 @@ namespace Janus.Windows.TimeLine
 						{
 							// At either end of the range (e() or n()), xa is moved one d() inward
 							// and o() is applied before he is resynced.
-							if (base.m().h() == base.m().e())
+							if (base.HScroll.Value == base.HScroll.Minimum)
 							{
-								base.m().xa = base.m().e() + base.m().d();
-								base.m().o();
+								base.HScroll.xa = base.HScroll.Minimum + base.HScroll.LargeChange;
+								base.HScroll.o();
 							}
-							if (base.m().h() == base.m().n())
+							if (base.HScroll.Value == base.HScroll.Maximum)
 							{
-								base.m().xa = base.m().n() - base.m().d();
-								base.m().o();
+								base.HScroll.xa = base.HScroll.Maximum - base.HScroll.LargeChange;
+								base.HScroll.o();
 							}
-							this.he = base.m().h();
+							this.he = base.HScroll.Value;
 							return;
 						}
 					}
@@ -537,9 +537,9 @@ namespace Janus.Windows.TimeLine
 					// offset is computed from the old aeo before aeo moves to the new row. Rows
 					// are RowHeight − 1 pixels apart: going from row 10 to row 7 with RowHeight 20
 					// gives 3 × 19 = 57 pixels down.
-					int offset = (this.aeo.b() - base.n().h()) * (this.RowHeight - 1);
+					int offset = (this.aeo.b() - base.VScroll.Value) * (this.RowHeight - 1);
 					// aap is indexed by row, so it needs an entry for every vertical position.
-					this.aeo = (RowInfo)this.aap[base.n().h()];
+					this.aeo = (RowInfo)this.aap[base.VScroll.Value];
 					if (this.adk != null)
 					{
 						// adk moves in both branches. It is hidden only when its new top lies
@@ -1007,13 +1007,13 @@ namespace Janus.Windows.TimeLine
 			// Scrolls the shortest distance that shows the row. At position 10 with 5 rows visible
 			// (10 to 14), row 17 sets the position to 17 + 1 − 5 = 13.
 			int itemRow = itemUtilizer.a().b() + itemUtilizer.a().d();
-			if (base.n().h() + base.n().d() < itemRow + 1)
+			if (base.VScroll.Value + base.VScroll.LargeChange < itemRow + 1)
 			{
-				base.n().e(itemRow + 1 - base.n().d());
+				base.VScroll.Value = itemRow + 1 - base.VScroll.LargeChange;
 			}
-			else if (base.n().h() > itemRow)
+			else if (base.VScroll.Value > itemRow)
 			{
-				base.n().e(itemRow);
+				base.VScroll.Value = itemRow;
 			}
 
 			int secondsForRowSwitch = 0;
@@ -1152,11 +1152,11 @@ namespace Janus.Windows.TimeLine
 				case ScrollEventType.LargeDecrement:
 					// Integer division drops any remainder, so 200 / 40 gives 5 and 230 / 40 also
 					// gives 5.
-					factor = -base.m().d() / base.m().f();
+					factor = -base.HScroll.LargeChange / base.HScroll.f();
 					pscap = this.yh;
 					break;
 				case ScrollEventType.LargeIncrement:
-					factor = (base.m().d() / base.m().f());
+					factor = (base.HScroll.LargeChange / base.HScroll.f());
 					pscap = this.yh;
 					break;
 				case ScrollEventType.ThumbPosition:
@@ -1166,7 +1166,7 @@ namespace Janus.Windows.TimeLine
 					pscap = this.yh;
 					break;
 				case ScrollEventType.ThumbTrack:
-					factor = base.m().h() - this.he;
+					factor = base.HScroll.Value - this.he;
 					pscap = 8;
 					break;
 			}
@@ -1184,7 +1184,7 @@ namespace Janus.Windows.TimeLine
 				{
 					float resultingFactor = factor * ((float)pscap / (float)this.yh);
 					resultingFactor *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.yg.Year);
-					this.he = base.m().h();
+					this.he = base.HScroll.Value;
 					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
@@ -1201,7 +1201,7 @@ namespace Janus.Windows.TimeLine
 					// days, times BottomTier.Count.
 					float resultingFactor = factor * ((float)pscap / (float)this.yh);
 					resultingFactor *= System.DateTime.DaysInMonth(this.yg.Year, this.yg.Month);
-					this.he = base.m().h();
+					this.he = base.HScroll.Value;
 					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
@@ -1215,7 +1215,7 @@ namespace Janus.Windows.TimeLine
 				// they amount to a second.
 				if (dateScrolled != this.FirstDate)
 				{
-					this.he = base.m().h();
+					this.he = base.HScroll.Value;
 				}
 			}
 

@@ -1071,9 +1071,9 @@ namespace Janus.Windows.TimeLine
                             // b() is used as the row's position in visibleRows. Scrolling happens
                             // only when that position is below h(), and it sets the scroll value
                             // to exactly that position.
-                            if (trTarget.b() < base.n().h())
+                            if (trTarget.b() < base.VScroll.Value)
                             {
-                                base.n().e(trTarget.b());
+                                base.VScroll.Value = trTarget.b();
                             }
                         }
                     }
@@ -1122,9 +1122,9 @@ namespace Janus.Windows.TimeLine
                             // Scrolls just enough to bring the target row into view. Example: h()
                             // at 10, d() at 5 and a target at position 15 give 16 > 15, so e
                             // receives 11.
-                            if (trTarget.b() + 1 > base.n().h() + base.n().d())
+                            if (trTarget.b() + 1 > base.VScroll.Value + base.VScroll.LargeChange)
                             {
-                                base.n().e(trTarget.b() + 1 - base.n().d());
+                                base.VScroll.Value = trTarget.b() + 1 - base.VScroll.LargeChange;
                             }
                         }
                     }
@@ -1151,9 +1151,9 @@ namespace Janus.Windows.TimeLine
                     this.b(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
-                    if (trTarget.b() + 1 > base.n().h() + base.n().d())
+                    if (trTarget.b() + 1 > base.VScroll.Value + base.VScroll.LargeChange)
                     {
-                        base.n().e(trTarget.b() + 1 - base.n().d());
+                        base.VScroll.Value = trTarget.b() + 1 - base.VScroll.LargeChange;
                     }
                     break;
 
@@ -1166,9 +1166,9 @@ namespace Janus.Windows.TimeLine
                     this.b(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
-                    if (trTarget.b() < base.n().h())
+                    if (trTarget.b() < base.VScroll.Value)
                     {
-                        base.n().e(trTarget.b());
+                        base.VScroll.Value = trTarget.b();
                     }
                     break;
 
