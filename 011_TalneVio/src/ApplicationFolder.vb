@@ -150,7 +150,7 @@ Public Class ApplicationFolder
                         Exit For
                     End If
                 Next
-                If mCurrentView IsNot Nothing AndAlso TalneVioApp.ConfigDataSet IsNot Nothing AndAlso mFolderName IsNot Nothing Then
+                If mCurrentView IsNot Nothing AndAlso TalneVioApp.ab IsNot Nothing AndAlso mFolderName IsNot Nothing Then
                     Dim saved As ConfigDataSet.FolderViewsRow = TalneVioApp.ConfigDataSet.FolderViews.FindByFolderName(mFolderName)
                     If saved IsNot Nothing Then
                         mCurrentView.ViewName = saved.ViewName
