@@ -128,4 +128,18 @@ Public Class SRCustomControlsTests
             Assert.Equal("", combo.GetComboSelectionValue())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MultiColumnComboSelectsByValueAndByAnotherColumn()
+        Using f As New Form
+            Dim combo As New SRMCCComboBox
+            f.Controls.Add(combo)
+            combo.FillMCComboboxWithDataTable(Table())
+            Assert.Equal(7, combo.SetMCComboSelectionValue("7"))
+            Assert.Equal("Seller", combo.Text)
+            combo.SetMCComboSelectionWhere("Display", "Buyer")
+            Assert.Equal("3", combo.GetMCComboSelectionValue())
+            Assert.Equal(-1, combo.SetMCComboSelectionValue(""))
+        End Using
+    End Sub
 End Class

@@ -608,11 +608,10 @@ namespace Janus.Windows.GridEX
         /// <summary>Widens each visible column to fit its header and cells.</summary>
         public void AutoSizeColumns()
         {
-            foreach (DataGridViewColumn dc in view.Columns)
-            {
-                int w = dc.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, true);
-                if (dc.Tag is GridEXColumn c) c.Width = w;
-            }
+            // Widths are measured first: setting a column's Width lays the view's columns out again.
+            var widths = view.Columns.Cast<DataGridViewColumn>().Where(dc => dc.Tag is GridEXColumn)
+                .Select(dc => new { c = (GridEXColumn)dc.Tag, w = dc.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, true) }).ToList();
+            foreach (var x in widths) x.c.Width = x.w;
         }
 
         public void AutoSizeColumns(GridEXTable table) => AutoSizeColumns();
