@@ -396,6 +396,53 @@ Partial Public Class ContactDataControl
     End Sub
 
     ' Populates the combo boxes and the dropdown buttons
+    ''' <summary>
+    ''' Sets the control up once, for both ways it is filled (FillContactForm and a data source):
+    ''' the five phone boxes, labels and buttons in slot order; the hold box of each phone name at
+    ''' the slot its menu key gives (AddressBookPhoneId - 1); then the combos and menus.
+    ''' </summary>
+    Private Sub PrepareForm()
+        If PhoneHoldCollection IsNot Nothing Then Exit Sub
+
+        TextPhoneCollection = New ArrayList(New Object() {txtPhone1, txtPhone2, txtPhone3, txtPhone4, txtPhone5})
+        ButtonPhoneCollection = New ArrayList(New Object() {btnPhone1, btnPhone2, btnPhone3, btnPhone4, btnPhone5})
+        LabelPhoneCollection = New ArrayList(New Object() {lblPhone1, lblPhone2, lblPhone3, lblPhone4, lblPhone5})
+
+        ' The hold boxes by the column each is bound to in OnDataSourceChanged.
+        Dim holdByName As New Hashtable
+        holdByName("PhoneAssistant") = txtHoldPhone1
+        holdByName("PhoneCallback") = txtHoldPhone2
+        holdByName("PhoneCar") = txtHoldPhone3
+        holdByName("PhoneCompany") = txtHoldPhone4
+        holdByName("PhonePrimary") = txtHoldPhone5
+        holdByName("PhoneBusinessFax") = txtHoldPhone6
+        holdByName("PhoneHome") = txtHoldPhone7
+        holdByName("PhoneHome2") = txtHoldPhone8
+        holdByName("PhoneHomeFax") = txtHoldPhone9
+        holdByName("PhoneISDN") = txtHoldPhone10
+        holdByName("PhoneMobile") = txtHoldPhone11
+        holdByName("PhoneOther") = txtHoldPhone12
+        holdByName("PhoneOtherFax") = txtHoldPhone13
+        holdByName("PhonePager") = txtHoldPhone14
+        holdByName("PhoneRadio") = txtHoldPhone15
+        holdByName("PhoneTelex") = txtHoldPhone16
+        holdByName("PhoneTTYTDD") = txtHoldPhone17
+        holdByName("PhoneBusiness1") = txtHoldPhone18
+        holdByName("PhoneBusiness2") = txtHoldPhone19
+
+        Dim dt As DataTable = Functions.Data.GetDataTable("SELECT [AddressBookPhoneId], [AddressBookDBPhoneName] FROM tblAddressBookPhoneNames ORDER BY AddressBookPhoneId", False)
+        PhoneHoldCollection = New ArrayList
+        For Each row As DataRow In dt.Rows
+            Dim slot As Integer = CInt(row(0)) - 1
+            While PhoneHoldCollection.Count <= slot
+                PhoneHoldCollection.Add(Nothing)
+            End While
+            PhoneHoldCollection(slot) = holdByName(CStr(row(1)))
+        Next
+
+        PopulateCombos()
+    End Sub
+
     Private Sub PopulateCombos()
         Dim sqlCmd_Combos As String
         ' A lead gets the lead statuses plus the contact status with StatusOrder 1, all sorted by

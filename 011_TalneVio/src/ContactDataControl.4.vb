@@ -111,6 +111,57 @@ Partial Public Class ContactDataControl
     End Function
 #End Region
 
+#Region "Phone Code"
+    ''' <summary>
+    ''' Shows five of the contact's phone numbers: the slots its phone layout names (an individual
+    ''' keeps one, for example "4,17,10,5,6"), else the first five. Each box gets its slot's number
+    ''' and its label the slot's name, and the phone menus mark every slot that holds a number.
+    ''' </summary>
+    Public Sub ListPhoneNumbers()
+        Dim layout() As String = Nothing
+        If TypeOf Me.myContact Is ZallaLix.clsAddressBookIndividual Then
+            layout = Split(CType(Me.myContact, ZallaLix.clsAddressBookIndividual).PhoneLayout, ",")
+        End If
+
+        phoneLoadingFlag = True
+        For i As Integer = 0 To Me.TextPhoneCollection.Count - 1
+            Dim slot As Integer = i
+            If layout IsNot Nothing AndAlso i < layout.Length AndAlso IsNumeric(layout(i)) Then slot = CInt(layout(i))
+            If slot < 0 OrElse slot >= Me.PhoneHoldCollection.Count OrElse Me.PhoneHoldCollection(slot) Is Nothing Then slot = i
+
+            CType(Me.TextPhoneCollection(i), SRCustomControls.SRTextBoxPhoneNumber).Text = CType(Me.PhoneHoldCollection(slot), SRCustomControls.SRTextBoxPhoneNumber).Text
+            CType(Me.TextPhoneCollection(i), SRCustomControls.SRTextBoxPhoneNumber).Tag = slot
+            CType(Me.LabelPhoneCollection(i), SRCustomControls.SRLabel).Text = CStr(Me.PhoneLabelNames(slot))
+        Next
+        phoneLoadingFlag = False
+
+        For slot As Integer = 0 To Me.PhoneHoldCollection.Count - 1
+            If Me.PhoneHoldCollection(slot) Is Nothing Then Continue For
+            If CType(Me.PhoneHoldCollection(slot), SRCustomControls.SRTextBoxPhoneNumber).Text <> "" Then
+                SetPhoneButtonChecks(slot)
+            Else
+                ClearPhoneButtonChecks(slot)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Marks the slot's entry in each phone menu with the check picture, as the e-mail menu marks
+    ''' the addresses it holds.
+    ''' </summary>
+    Private Sub SetPhoneButtonChecks(ByVal slot As Integer)
+        For Each menu As Janus.Windows.UI.CommandBars.UIContextMenu In Me.contextMenuArray
+            TalneVio.Global.Functions.Dropdown.AddPictureToContextMenu(menu, slot, Me.ImageList1.Images(0))
+        Next
+    End Sub
+
+    Private Sub ClearPhoneButtonChecks(ByVal slot As Integer)
+        For Each menu As Janus.Windows.UI.CommandBars.UIContextMenu In Me.contextMenuArray
+            TalneVio.Global.Functions.Dropdown.ClearPictureFromContextMenu(menu, slot)
+        Next
+    End Sub
+#End Region
+
 #Region "Address Code"
     Public Sub ListAddresses()
         Dim i As Integer
