@@ -198,6 +198,35 @@ NextIteration:
     End Property
 
 
+    ''' <summary>
+    ''' Opens the selected document in the program its type is associated with.
+    ''' </summary>
+    Public Overrides Sub Edit()
+        Dim documentUC As Long = Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentUC", True, False))
+        If documentUC = 0 Then Exit Sub
+        TalneVio.Global.Functions.Document.ViewDocumentFromUC(documentUC, FenriLio.PublicVariables.CurrentUserID)
+    End Sub
+
+    Private Sub EmailDocument_Click(ByVal sender As System.Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs)
+        Dim documentUC As Long = Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentUC", True, False))
+        If documentUC = 0 Then Exit Sub
+        TalneVio.Global.Functions.Document.EmailDocumentFromUC(documentUC, FenriLio.PublicVariables.CurrentUserID)
+    End Sub
+
+    ''' <summary>
+    ''' Prints the selected document. As when it is opened, a path chosen by the user or a link to
+    ''' the computer is absolute, any other path lies under the documents folder.
+    ''' </summary>
+    Private Sub cmdPrintDoc_Click(ByVal sender As System.Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs)
+        Dim path As String = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentPath", True, False)
+        If path = "" Then Exit Sub
+        If Not (TalneVio.Global.Functions.Misc.GetBooleanFromString(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentLocationChosenByUser", True, False)) _
+                Or TalneVio.Global.Functions.Misc.GetBooleanFromString(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentIsLinkToComputer", True, False))) Then
+            path = FenriLio.PublicVariables.locations.Documents & "\" & path
+        End If
+        FenriLio.Functions.Document.PrintDocument(path)
+    End Sub
+
     Public Sub Grid_ReLoad(Optional ByVal PropertyName As String = "", Optional ByVal ContactName As String = "", Optional ByVal DocumentDescription As String = "")
 
         LoadDocuments(PropertyName, ContactName, DocumentDescription)
