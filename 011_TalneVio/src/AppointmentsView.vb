@@ -182,6 +182,23 @@ Public Class AppointmentsView
 
         If Not ShowProgressBar Then TalneVioApp.MainForm.HideProgressBar()
     End Sub
+    ''' <summary>
+    ''' The schedule shows the items of the owners it holds (its OwnerMember is UserId): one owner
+    ''' for each owner value the loaded calendar items carry.
+    ''' </summary>
+    Private Sub FillOwners()
+        Dim ownerValues As New List(Of String)
+        Schedule.Owners.Clear()
+        For Each row As DataRow In Me.TalneVioDataSet1.tblCalendarItems.Rows
+            If row.RowState = DataRowState.Deleted OrElse IsDBNull(row("UserID")) Then Continue For
+            Dim ownerValue As String = CStr(row("UserID"))
+            If Not ownerValues.Contains(ownerValue) Then
+                ownerValues.Add(ownerValue)
+                Schedule.Owners.Add(ownerValue, ownerValue)
+            End If
+        Next
+    End Sub
+
     Private Sub CreateFormatConditions()
         Dim parentField As ScheduleField = Schedule.Fields("ItemType")
 
