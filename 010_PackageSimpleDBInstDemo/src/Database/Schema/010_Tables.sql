@@ -421,6 +421,7 @@ CREATE TABLE [dbo].[tblAddressBook] (
 GO
 
 CREATE TABLE [dbo].[tblAddressBookPhoneNames] (
+	[AddressBookPhoneId] int NOT NULL PRIMARY KEY,
 	[AddressBookPhoneName] varchar(255) NULL,
 	[AddressBookDBPhoneName] varchar(255) NULL
 )
@@ -726,12 +727,12 @@ CREATE TABLE [dbo].[tblDeal] (
 	[DealUC] int NOT NULL PRIMARY KEY,
 	[DealRelatedSalespersonABookUniqueCode_FK] int NULL,
 	[DealName] varchar(100) NULL,
+	[DealType_FK] int NULL,
 	[DealWhoEntered] varchar(100) NULL,
 	[dealID] int NULL,
 	[DealTeam] bit NULL DEFAULT 0,
 	[PropertyUC_FK] int NULL,
 	[Deleted] bit NULL DEFAULT 0,
-	[DealType_FK] int NULL,
 	[ApprovalStatus] int NULL,
 	[DealNum] varchar(255) NULL,
 	[FileNumber] varchar(50) NULL,
@@ -1005,7 +1006,6 @@ GO
 CREATE TABLE [dbo].[tblDealTypes] (
 	[DealTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
 	[DealType] int NULL,
-	[DealType_FK] int NULL,
 	[DealTypeString] varchar(4000) NULL,
 	[DealTypeDescription] varchar(255) NULL,
 	[DealTypeUC1] int NULL
@@ -1073,6 +1073,8 @@ CREATE TABLE [dbo].[tblDocuments] (
 	[DocumentWhoEnteredUserLogin_FK] varchar(50) NULL,
 	[DocumentWhoModifiedUserLogin_FK] varchar(50) NULL,
 	[DocumentDocTemplateUC_FK] int NULL,
+	[DocumentSystemType_FK] int NULL,
+	[DocumentUseType_FK] int NULL,
 	[DocumentLocationChosenByUser] bit NULL DEFAULT 0,
 	[DocumentName] nvarchar(100) NULL,
 	[DocumentDateTimeEntered] varchar(255) NULL,
@@ -1083,14 +1085,12 @@ GO
 
 CREATE TABLE [dbo].[tblDocumentSystemTypes] (
 	[DocumentSystemTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-	[DocumentSystemType_FK] int NULL,
 	[DocumentSystemTypeDescription] varchar(255) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblDocumentUseType] (
-	[DocumentUseTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-	[DocumentUseType_FK] int NULL
+	[DocumentUseTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY
 )
 GO
 
