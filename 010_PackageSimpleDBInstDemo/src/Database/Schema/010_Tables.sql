@@ -92,6 +92,7 @@ GO
 
 CREATE TABLE [dbo].[tblABookProfile] (
 	[ABookProfileUC] int NOT NULL PRIMARY KEY,
+	[ABookUC_FK] int NULL,
 	[ABookProfileNum] int NULL,
 	[ABookProfileClassTypeUC_FK] int NULL,
 	[ABookProfileDealViewTypeUC_Fk] int NULL,
@@ -140,6 +141,7 @@ CREATE TABLE [dbo].[tblABookProfileBuyerInvestorCalcRes] (
 	[Income] money NULL,
 	[TotalDebt] money NULL,
 	[DebtRatio] decimal(18,4) NULL,
+	[LTV] decimal(18,4) NULL,
 	[Rate] decimal(18,4) NULL,
 	[Amort] int NULL,
 	[BasedOnMtgDown] money NULL,
@@ -263,6 +265,7 @@ CREATE TABLE [dbo].[tblABookProfileTenantCalcCom] (
 	[ABookProfileUC_FK] int NULL,
 	[Taxes] money NULL,
 	[Insurance] money NULL,
+	[CAM] money NULL,
 	[Miscellaneous] money NULL,
 	[TotalExtras] money NULL
 )
@@ -715,11 +718,20 @@ CREATE TABLE [dbo].[tblCustomAttributes] (
 	[CustomAttributeTableUC_FK] int NULL,
 	[CustomAttributeRecordUC_FK] int NULL,
 	[CustomAttributeFieldUC_FK] int NULL,
+	[CustomAttributeFieldValue] varchar(5000) NULL,
+	[CustomAttributeFieldOrder] int NULL,
 	[CustomAttributeDateTimeEntered] datetime NULL,
 	[CustomAttributeWhoEnteredUserLogin_FK] varchar(50) NULL,
 	[CustomAttributeDateTimeModified] datetime NULL,
 	[CustomAttributeWhoModifiedUserLogin_FK] varchar(50) NULL,
 	[CustomAttributeFieldUC] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomFeatures] (
+	[CustomFeatureUC] int NOT NULL PRIMARY KEY,
+	[CustomFeatureName] varchar(50) NULL,
+	[CustomFeatureYesNo] bit NULL DEFAULT 0
 )
 GO
 
