@@ -17,6 +17,7 @@ namespace SqlServerStub
     {
         public Dictionary<string, Var> Vars = new Dictionary<string, Var>(StringComparer.OrdinalIgnoreCase);
         public string Proc; public int Return; public bool InProc; public int Depth;
+        public bool Function; public object ReturnValue; public Stmt ReturnStmt;
     }
 
     class Flow : Exception { public string Kind; public Flow(string k) { Kind = k; } }
@@ -72,7 +73,7 @@ namespace SqlServerStub
             NonQuery("PRAGMA busy_timeout=10000; CREATE TABLE IF NOT EXISTS __procs (name TEXT PRIMARY KEY COLLATE NOCASE, text TEXT); " +
                 "CREATE TABLE IF NOT EXISTS __views (name TEXT PRIMARY KEY COLLATE NOCASE, types TEXT); " +
                 "CREATE TEMP VIEW sysobjects AS SELECT name, rowid AS id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS xtype, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type, 1 AS uid " +
-                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT IN ('__procs', '__views') UNION ALL SELECT name, 1000000 + rowid, 'P', 'P', 1 FROM main.__procs; " +
+                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT IN ('__procs', '__views') UNION ALL SELECT name, 1000000 + rowid, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, 1 FROM main.__procs; " +
                 "CREATE TEMP TABLE sysdatabases (name TEXT COLLATE NOCASE, dbid INTEGER, filename TEXT)", null);
         }
 
@@ -123,7 +124,7 @@ namespace SqlServerStub
             string schema = "main", name = table;
             int dot = table.IndexOf('.');
             if (dot > 0) { schema = table.Substring(0, dot); name = table.Substring(dot + 1); }
-            else if (table.StartsWith("#") || table.StartsWith("@")) schema = "temp";
+            else if (table.StartsWith("#") || table.StartsWith("@") || table.StartsWith("__tvf")) schema = "temp";
             r = new List<ColInfo>();
             using (var cmd = conn.CreateCommand())
             {
@@ -348,6 +349,45 @@ namespace SqlServerStub
             return 0;
         }
 
+        // ------------------------------------------------------------ user functions
+        public bool IsFunction(string name) { var t = ProcText(name); return t != null && t.StartsWith("CREATE FUNCTION"); }
+
+        int fnDepth;
+
+        /// <summary>Runs a function: a scalar one returns its value; a table-valued one fills the temp table intoTemp.</summary>
+        public object CallFunction(string name, object[] args, int depth, string intoTemp)
+        {
+            string text = ProcText(name);
+            if (text == null || !text.StartsWith("CREATE FUNCTION")) throw new SqlError(4121, "Cannot find either column \"dbo\" or the user-defined function or aggregate \"dbo." + name + "\", or the name is ambiguous.");
+            if (Math.Max(depth, fnDepth) >= 32) throw new SqlError(217, "Maximum stored procedure, function, trigger, or view nesting level exceeded (limit 32).");
+            var parser = new Parser(text, this);
+            var pars = parser.ProcHeader();
+            if (args.Length > pars.Count) throw new SqlError(8144, "Procedure or function " + name + " has too many arguments specified.");
+            var f = new Frame { Proc = name, InProc = true, Function = true, Depth = Math.Max(depth, fnDepth) + 1 };
+            for (int k = 0; k < pars.Count; k++)
+            {
+                if (k >= args.Length && pars[k].Sql == null) throw new SqlError(313, "An insufficient number of arguments were supplied for the procedure or function " + name + ".");
+                f.Vars[pars[k].Name] = new Var { Type = pars[k].Type, Value = Values.To(pars[k].Type, k < args.Length ? (args[k] is DBNull ? null : args[k]) : Eval(pars[k].Sql, pars[k].Vars, f)) };
+            }
+            if (parser.ReturnTable != null) { NonQuery("DROP TABLE IF EXISTS temp." + Parser.Q(parser.Returns), null); NonQuery(parser.ReturnTable, null); colCache.Remove(parser.Returns); f.Vars[parser.Returns] = new Var { Type = "table" }; }
+            fnDepth = f.Depth; bool savedNoCount = noCount; var savedCapture = capture; noCount = true; capture = null;
+            try
+            {
+                try { foreach (var s in parser.ParseBatch()) Run(s, f); } catch (Flow fl) { if (fl.Kind != "return") throw; }
+                if (intoTemp == null) return f.ReturnStmt == null || f.ReturnStmt.Sql == null ? null : Values.To(parser.Returns, Eval(f.ReturnStmt.Sql, f.ReturnStmt.Vars, f));
+                NonQuery("DROP TABLE IF EXISTS temp." + Parser.Q(intoTemp), null);
+                if (parser.ReturnTable != null) NonQuery("ALTER TABLE temp." + Parser.Q(parser.Returns) + " RENAME TO " + Parser.Q(intoTemp), null);
+                else using (var cmd = Command("CREATE TEMP TABLE " + Parser.Q(intoTemp) + " AS SELECT * FROM " + f.ReturnStmt.Sql, f.ReturnStmt.Vars, f)) cmd.ExecuteNonQuery();
+                colCache.Remove(intoTemp);
+                return null;
+            }
+            finally
+            {
+                fnDepth = depth; noCount = savedNoCount; capture = savedCapture;
+                if (parser.ReturnTable != null) NonQuery("DROP TABLE IF EXISTS temp." + Parser.Q(parser.Returns), null);
+            }
+        }
+
         // ------------------------------------------------------------ statements
         Dictionary<string, object> Bind(List<string> vars, Frame f)
         {
@@ -407,6 +447,9 @@ namespace SqlServerStub
 
         void Run(Stmt s, Frame f)
         {
+            if (s.Tvfs != null)
+                foreach (var tv in s.Tvfs)
+                    CallFunction(tv.Name, tv.Sql.Length == 0 ? new object[0] : tv.Sql.Split('\u0001').Select(x => Eval(x, tv.Vars, f)).ToArray(), f.Depth, tv.OutVar);
             switch (s.Kind)
             {
                 case "noop": return;
@@ -423,7 +466,8 @@ namespace SqlServerStub
                     return;
                 case "break": case "continue": throw new Flow(s.Kind);
                 case "return":
-                    if (s.Sql != null) f.Return = (int)Values.ToLong(Eval(s.Sql, s.Vars, f) ?? 0L);
+                    if (f.Function) f.ReturnStmt = s;
+                    else if (s.Sql != null) f.Return = (int)Values.ToLong(Eval(s.Sql, s.Vars, f) ?? 0L);
                     throw new Flow("return");
                 case "declare":
                     foreach (var d in s.Decls)
@@ -519,7 +563,7 @@ namespace SqlServerStub
                     NonQuery("INSERT OR REPLACE INTO __views (name, types) VALUES ($n, $t)", new Dictionary<string, object> { { "$n", s.Name }, { "$t", string.Join("|", s.Types.Select(x => x ?? "")) } });
                     colCache.Clear();
                     return;
-                case "unsupported": throw new SqlError(40000, "CREATE FUNCTION and CREATE TRIGGER are not supported by this server.");
+                case "unsupported": throw new SqlError(40000, "CREATE TRIGGER is not supported by this server.");
                 case "drop": Drop(s); return;
                 case "altercolumn": AlterColumn(s.Name, s.Name2, s.Text); return;
                 case "createdb":
@@ -577,7 +621,7 @@ namespace SqlServerStub
         void Drop(Stmt s)
         {
             string what = s.Name2, name = s.Name;
-            if (what == "PROCEDURE")
+            if (what == "PROCEDURE" || what == "FUNCTION")
             {
                 if (NonQuery("DELETE FROM __procs WHERE name = $n", new Dictionary<string, object> { { "$n", name } }) == 0 && !s.Flag)
                     throw new SqlError(3701, "Cannot drop the procedure '" + name + "', because it does not exist or you do not have permission.");

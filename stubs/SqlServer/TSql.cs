@@ -117,6 +117,7 @@ namespace SqlServerStub
         public bool Flag;                   // option ON, EXEC with return variable, IF EXISTS ...
         public string InsertTable;          // table whose identity an INSERT sets
         public Stmt Source;                 // INSERT ... EXEC
+        public List<ExecArg> Tvfs;          // table-valued functions to fill first (Name, args in Sql, temp table in OutVar)
     }
 
     public class ExecArg { public string Name; public string Sql; public List<string> Vars = new List<string>(); public bool Output; public string OutVar; }
@@ -162,9 +163,11 @@ namespace SqlServerStub
         }
 
         /// <summary>CREATE PROCEDURE name [(] @p type [= default] [OUTPUT], ... [)] [WITH ...] AS: the parameters; the body follows.</summary>
+        public string Returns, ReturnTable; // a function's return type, @table variable or "table" (inline), and its CREATE
+
         public List<Decl> ProcHeader()
         {
-            Expect("CREATE"); Expect("PROCEDURE"); ObjectName(); if (AcceptOp(";")) p++;
+            Expect("CREATE"); bool fn = Accept("FUNCTION"); if (!fn) Expect("PROCEDURE"); ObjectName(); if (AcceptOp(";")) p++;
             bool paren = AcceptOp("(");
             var l = new List<Decl>();
             if (Cur.K == K.Var)
@@ -178,6 +181,13 @@ namespace SqlServerStub
                     VarTypes[d.Name] = d.Type; l.Add(d);
                 } while (AcceptOp(","));
             if (paren) ExpectOp(")");
+            if (fn)
+            {
+                Expect("RETURNS");
+                if (Cur.K == K.Var) { Returns = Cur.S.ToLowerInvariant(); p++; Expect("TABLE"); List<string> cn; ReturnTable = "CREATE TEMP TABLE " + Q(Returns) + " " + TableBody(Returns, out cn); VarTypes[Returns] = "table"; }
+                else if (Accept("TABLE")) Returns = "table";
+                else Returns = TypeName();
+            }
             if (Accept("WITH")) { do p++; while (AcceptOp(",")); }
             if (Accept("FOR")) Expect("REPLICATION");
             Expect("AS");
@@ -196,10 +206,15 @@ namespace SqlServerStub
             }
         }
 
+        List<ExecArg> tvfs = new List<ExecArg>(); static int tvfCount;
+
         Stmt Statement()
         {
             vars = new List<string>(); scope = new List<KeyValuePair<string, string>>();
+            var savedTvfs = tvfs; tvfs = new List<ExecArg>();
             var s = StatementCore();
+            if (tvfs.Count > 0) s.Tvfs = tvfs;
+            tvfs = savedTvfs;
             while (AcceptOp(";")) { }
             return s;
         }
@@ -241,6 +256,7 @@ namespace SqlServerStub
                 {
                     p++; var s = new Stmt { Kind = "return" };
                     if (StartsExpr()) { string ty; s.Sql = Expr(out ty); s.Vars = vars; }
+                    else if (Is("SELECT") || Is("WITH")) { s.Sql = "(" + Query() + ")"; s.Vars = vars; }
                     return s;
                 }
                 case "PRINT": { p++; string ty; var e = Expr(out ty); return new Stmt { Kind = "print", Sql = e, Vars = vars }; }
@@ -442,7 +458,7 @@ namespace SqlServerStub
             {
                 string what = Cur.U == "PROC" ? "PROCEDURE" : Cur.U; p++;
                 string name = ObjectName();
-                var s = new Stmt { Kind = what == "VIEW" ? "view" : what == "PROCEDURE" ? "proc" : "unsupported", Name = name, Flag = alter, Text = text };
+                var s = new Stmt { Kind = what == "VIEW" ? "view" : what == "PROCEDURE" || what == "FUNCTION" ? "proc" : "unsupported", Name = name, Flag = alter, Text = text };
                 if (what == "VIEW")
                 {
                     if (AcceptOp("(")) throw new SqlError(40000, "View column lists are not supported by this server.");
@@ -453,7 +469,7 @@ namespace SqlServerStub
                     s.Types = types.Select(ResolveType).ToList();
                     Accept("WITH"); Accept("CHECK"); Accept("OPTION");
                 }
-                else if (what == "PROCEDURE") { s.Text = ProcText(name); p = t.Count - 1; }
+                else if (what != "TRIGGER") { s.Text = "CREATE " + what + " " + Q(name) + " " + text.Substring(Cur.Pos); p = t.Count - 1; }
                 else p = t.Count - 1;
                 return s;
             }
@@ -829,7 +845,14 @@ namespace SqlServerStub
                 {
                     it.Table = TableNameRaw(out bool temp);
                     it.Sql = TableName2(Db2Sys(it.Table));
-                    if (IsOp("(")) throw new SqlError(40000, "Table-valued functions are not supported by this server.");
+                    if (IsOp("("))
+                    {
+                        // a table-valued function: filled into a temp table before the statement runs
+                        var fn = new ExecArg { Name = it.Table, OutVar = "__tvf" + (++tvfCount) };
+                        var save = vars; vars = fn.Vars; List<string> ts; var args = Args(out ts); vars = save;
+                        fn.Sql = string.Join("\u0001", args); tvfs.Add(fn);
+                        it.Sql = "temp." + Q(fn.OutVar); it.Table = null;
+                    }
                 }
                 Accept("AS");
                 if (Cur.K == K.Id && (Cur.Quoted || !Reserved.Contains(Cur.U)) && Cur.U != "WITH") { it.Alias = Cur.S; p++; }
@@ -1178,7 +1201,7 @@ namespace SqlServerStub
             // names: a, a.b, a.b.c, function calls
             var parts = new List<Tok> { c }; p++;
             while (IsOp(".") && (Peek().K == K.Id || (Peek().K == K.Op && Peek().S == "."))) { p++; if (IsOp(".")) { parts.Add(new Tok { K = K.Id, S = "" }); continue; } parts.Add(Cur); p++; }
-            if (IsOp("(") && !c.Quoted || (IsOp("(") && parts.Count > 1)) return Function(parts.Last().S.ToUpperInvariant(), out type);
+            if (IsOp("(") && !c.Quoted || (IsOp("(") && parts.Count > 1)) return Function(parts.Last().S.ToUpperInvariant(), out type, parts.Count > 1 ? parts.Last().S : null);
             var names = parts.Select(x => x.S).ToList();
             while (names.Count > 1 && (names[0].Equals("dbo", StringComparison.OrdinalIgnoreCase) || names[0] == "")) names.RemoveAt(0);
             if (names.Count >= 3 && (names[1] == "" || names[1].Equals("dbo", StringComparison.OrdinalIgnoreCase))) names.RemoveAt(1);
@@ -1231,7 +1254,7 @@ namespace SqlServerStub
 
         static readonly string[] DateParts = "year yy yyyy quarter qq q month mm m dayofyear dy y day dd d week wk ww weekday dw hour hh minute mi n second ss s millisecond ms".Split(' ');
 
-        string Function(string name, out string type)
+        string Function(string name, out string type, string udf = null)
         {
             type = null;
             if (name == "DATEADD" || name == "DATEDIFF" || name == "DATEPART" || name == "DATENAME")
@@ -1287,6 +1310,7 @@ namespace SqlServerStub
                 case "ERROR_SEVERITY": case "ERROR_STATE": type = "int"; return "16";
                 case "FULLTEXTSERVICEPROPERTY": case "SERVERPROPERTY": case "DATABASEPROPERTYEX": type = "int"; return "0";
             }
+            if (udf != null || db.IsFunction(name)) { type = null; return "tsql_udf(" + Lit(udf ?? name) + (a.Count > 0 ? ", " : "") + string.Join(", ", a) + ")"; }
             throw new SqlError(195, "'" + name + "' is not a recognized built-in function name.");
         }
     }

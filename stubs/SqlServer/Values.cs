@@ -329,6 +329,7 @@ namespace SqlServerStub
             });
             f("tsql_col_length", a => e.ColLength(ToText(A(a, 0)), ToText(A(a, 1))));
             f("tsql_db_name", a => e.Database);
+            f("tsql_udf", a => e.CallFunction((string)a[0], a.Skip(1).ToArray(), 0, null));
             f("tsql_user_name", a => "dbo");
             f("tsql_suser_sname", a => e.User);
             f("tsql_suser_name", a => e.User);
