@@ -50,51 +50,51 @@ namespace Janus.Windows.TimeLine
 		#region Internal Methods
 
 		/// <summary>
-		/// Rebuilds the selection for the zone returned by a(afj). The scale zones pass yg with
+		/// Rebuilds the selection for the zone returned by a(focusZone). The scale zones pass firstDate with
 		/// that tier's Interval and Count to b, and the items zone picks a row. base.Invalidate
 		/// runs at the end, except on the early return below.
 		/// </summary>
 		private void ae()
 		{
-			FocusZone zone = a( afj );
+			FocusZone zone = a( focusZone );
 			b( zone );
 			if ( zone == FocusZone.MiddleTierScale )
 			{
-				ado = false;
-				// The top and middle tiers empty abf; the bottom tier branch leaves abf as it is.
-				abf.Clear();
+				mouseIsDown = false;
+				// The top and middle tiers empty selectedItems; the bottom tier branch leaves selectedItems as it is.
+				selectedItems.Clear();
 
 				b(
-				a( yg, MiddleTier.Interval, MiddleTier.Count ) );
+				a( firstDate, MiddleTier.Interval, MiddleTier.Count ) );
 			}
 			else if ( zone == FocusZone.TopTierScale )
 			{
-				ado = false;
-				abf.Clear();
+				mouseIsDown = false;
+				selectedItems.Clear();
 
-				b( a( yg, TopTier.Interval, TopTier.Count ) );
+				b( a( firstDate, TopTier.Interval, TopTier.Count ) );
 			}
 			else if ( zone == FocusZone.Items )
 			{
-				adp.b( true );
-				adq = DateTime.MinValue;
-				ado = false;
+				selectedRange.b( true );
+				rangeAnchor = DateTime.MinValue;
+				mouseIsDown = false;
 
-				// Rows are walked only when yz has entries and aeo is set. With yz empty, aeo.b()
+				// Rows are walked only when groups has entries and topRow is set. With groups empty, topRow.b()
 				// is passed to b with -1 instead.
-				if ( yz.Count > 0 && aeo != null )
+				if ( groups.Count > 0 && topRow != null )
 				{
-					RowInfo row = aeo;
+					RowInfo row = topRow;
 					if ( row.a() != RowType.Group )
 					{
-						// adm takes the non-group row before g() replaces it. If g() yields null,
+						// focusedRow takes the non-group row before g() replaces it. If g() yields null,
 						// the fallback call is made and the method returns before base.Invalidate.
-						adm = row;
+						focusedRow = row;
 						row = g();
 
 						if ( row == null )
 						{
-							b( null, yg, aeo.b(), -1 );
+							b( null, firstDate, topRow.b(), -1 );
 							return;
 						}
 
@@ -105,21 +105,21 @@ namespace Janus.Windows.TimeLine
 						}
 					}
 
-					// adn is cleared, and adm is overwritten with the row finally chosen.
-					adn = null;
-					adm = row;
+					// focusedItem is cleared, and focusedRow is overwritten with the row finally chosen.
+					focusedItem = null;
+					focusedRow = row;
 
 					b( row );
 				}
-				else if ( aeo != null )
+				else if ( topRow != null )
 				{
-					b( null, yg, aeo.b(), -1 );
+					b( null, firstDate, topRow.b(), -1 );
 				}
 			}
 			else if ( zone == FocusZone.BottomTierScale )
 			{
-				ado = false; 
-				b( a( yg, BottomTier.Interval, BottomTier.Count ) );
+				mouseIsDown = false; 
+				b( a( firstDate, BottomTier.Interval, BottomTier.Count ) );
 			}
 			base.Invalidate();
 		}
@@ -135,11 +135,11 @@ namespace Janus.Windows.TimeLine
 				, ClientRectangle.Width , 0 );
 			if ( TimescaleTiers == TimescaleTiers.OneTier )
 			{
-				r.Height = aee.a();
+				r.Height = bottomTier.a();
 			}
 			else
 			{
-				r.Height = aed.a().Bottom;
+				r.Height = middleTier.a().Bottom;
 			}
 
 			if ( r.Contains( x, y ) ) { return true; }
@@ -159,36 +159,36 @@ namespace Janus.Windows.TimeLine
 		{
 			base.OnMouseUp( e );
 
-			// base.OnMouseUp raises MouseUp first, so handlers still see adl and ado as they were
+			// base.OnMouseUp raises MouseUp first, so handlers still see mouseDownLocation and mouseIsDown as they were
 			// during the press. Both are reset only afterwards.
-			adl = Point.Empty;
-			ado = false; 
+			mouseDownLocation = Point.Empty;
+			mouseIsDown = false; 
 		} 
 
 		private void d( bool activate )
 		{
-			xy.a( b( ThemedArea.DropDownCalendar ) );
-			xy.a( a( ThemedArea.DropDownCalendar ) );
-			xy.b( FirstDayOfWeek );
+			dropDownCalendar.a( b( ThemedArea.DropDownCalendar ) );
+			dropDownCalendar.a( a( ThemedArea.DropDownCalendar ) );
+			dropDownCalendar.b( FirstDayOfWeek );
 
 			Rectangle r = ClientRectangle;
 			r.Width = 200;
 			r.Location = PointToScreen( Cursor.Position );
 			r.Location = Cursor.Position;
-			// Any exception from xy.f(yg) is discarded, so the drop-down still opens.
+			// Any exception from dropDownCalendar.f(firstDate) is discarded, so the drop-down still opens.
 			try
 			{
-				xy.f( yg );
+				dropDownCalendar.f( firstDate );
 			}
 			catch
 			{
 			}
 
-			yf = true;
-			xy.Drop( r,
+			calendarDropped = true;
+			dropDownCalendar.Drop( r,
 				this );
 
-			Utilities.SetCapture( xy,
+			Utilities.SetCapture( dropDownCalendar,
 				activate );
 			// CalendarDropDown is raised only after the calendar has been dropped and passed to
 			// Utilities.SetCapture.
@@ -282,8 +282,8 @@ namespace Janus.Windows.TimeLine
 		#region Internal Methods
 
 		/// <summary>
-		/// Maps a client x to a date. f is the offset of x from ClientRectangle.Left divided by yh,
-		/// and the result is counted from yg. Only x is used; the public callers check bounds
+		/// Maps a client x to a date. f is the offset of x from ClientRectangle.Left divided by intervalWidth,
+		/// and the result is counted from firstDate. Only x is used; the public callers check bounds
 		/// first.
 		/// </summary>
 		private DateTime e( int x )
@@ -298,8 +298,8 @@ namespace Janus.Windows.TimeLine
 				f += 1f;
 			}
 
-			DateTime result = yg;
-			f /= yh;
+			DateTime result = firstDate;
+			f /= intervalWidth;
 
 			if ( BottomTier.Interval == TimeLineInterval.Year )
 			{
@@ -324,9 +324,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Other intervals are linear with acl seconds per unit of f. For example, acl 3600
+				// Other intervals are linear with secondsPerPixel seconds per unit of f. For example, secondsPerPixel 3600
 				// and f 2.25 add 8100 seconds.
-				result = result.AddSeconds( acl * f );
+				result = result.AddSeconds( secondsPerPixel * f );
 			}
 
 			return result;
@@ -354,7 +354,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				date = date.AddSeconds( acl * units );
+				date = date.AddSeconds( secondsPerPixel * units );
 			}
 
 			return date;
@@ -367,8 +367,8 @@ namespace Janus.Windows.TimeLine
 		/// <returns>The TimeLineItem object, or null if it does not exist.</returns>
 		public TimeLineItem GetItem( object dataRow )
 		{
-			// While aar is set, lookup throws InvalidOperationException instead of searching.
-			if ( aar )
+			// While rowsCached is set, lookup throws InvalidOperationException instead of searching.
+			if ( rowsCached )
 			{
 				throw new InvalidOperationException();
 			}
@@ -378,7 +378,7 @@ namespace Janus.Windows.TimeLine
 				return null;
 			}
 
-			foreach ( TimeLineItem item in abe )
+			foreach ( TimeLineItem item in layoutItems )
 			{
 				object boundRow = item.DataRow;
 				// A DataRowView entry matches either the view itself or its underlying DataRow, so
@@ -420,15 +420,15 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adp;
+				return selectedRange;
 			}
 			set
 			{
 				// Only Start and End are compared, so a value with the same bounds is ignored and
 				// nothing repaints. On a change, only the BottomTier.a() area is invalidated.
-				if ( adp.Start != value.Start || adp.End != value.End )
+				if ( selectedRange.Start != value.Start || selectedRange.End != value.End )
 				{
-					adp = value;
+					selectedRange = value;
 
 					b( FocusZone.BottomTierScale ); 
 					base.Invalidate( BottomTier.a() );
@@ -439,7 +439,7 @@ namespace Janus.Windows.TimeLine
 
 		private int e( bool previous )
 		{
-			return this.a( adp.Start, previous );
+			return this.a( selectedRange.Start, previous );
 		}
 
 		/// <summary>
@@ -449,11 +449,11 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private int a( DateTime date, bool previous )
 		{
-			if ( afj == FocusZone.TopTierScale
-				|| afj == FocusZone.MiddleTierScale )
+			if ( focusZone == FocusZone.TopTierScale
+				|| focusZone == FocusZone.MiddleTierScale )
 			{
 				TimeLineInterval interval = TopTier.Interval;
-				if ( afj == FocusZone.MiddleTierScale )
+				if ( focusZone == FocusZone.MiddleTierScale )
 				{
 					interval = MiddleTier.Interval;
 				}
@@ -538,20 +538,20 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Intervals other than Year and Month return acl as is, whatever date and previous
+				// Intervals other than Year and Month return secondsPerPixel as is, whatever date and previous
 				// are.
-				return acl;
+				return secondsPerPixel;
 			}
 		}
 
 		private int af()
 		{
-			if ( adp.Start != DateTime.MinValue )
+			if ( selectedRange.Start != DateTime.MinValue )
 			{
 				// Seconds from Start to End of the selected range, truncated to int. The result is
 				// 0 when Start is DateTime.MinValue. A span beyond about 68 years (2^31 seconds)
 				// does not fit in int.
-				return ( int ) adp.End.Subtract( adp.Start ).TotalSeconds;
+				return ( int ) selectedRange.End.Subtract( selectedRange.Start ).TotalSeconds;
 			}
 
 			return 0;
@@ -559,8 +559,8 @@ namespace Janus.Windows.TimeLine
 
 		internal void b( RowInfo row )
 		{
-			TimeLineGroupRow selectedGroup = abf.a( row.a().b() );
-			if ( aca )
+			TimeLineGroupRow selectedGroup = selectedItems.a( row.a().b() );
+			if ( allowMultiSelect )
 			{
 				// ModifierKeys is compared with ==, so only Ctrl alone or Alt alone counts;
 				// Ctrl+Shift falls through to single selection.
@@ -573,7 +573,7 @@ namespace Janus.Windows.TimeLine
 						return;
 					}
 
-					foreach ( TimeLineGroupRow r in aao )
+					foreach ( TimeLineGroupRow r in groupRows )
 					{
 						if ( r.Group.Index == row.c() )
 						{
@@ -592,25 +592,25 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			// When the row already has a group row in abf, row.a() is true and abf holds exactly
-			// one entry, the method returns without clearing abf.
+			// When the row already has a group row in selectedItems, row.a() is true and selectedItems holds exactly
+			// one entry, the method returns without clearing selectedItems.
 			if ( selectedGroup != null )
 			{
 				if ( row.a() )
 				{
-					if ( abf.Count == 1 )
+					if ( selectedItems.Count == 1 )
 					{
 						return;
 					}
 				}
 			}
 
-			if ( abf != null )
+			if ( selectedItems != null )
 			{
-				abf.Clear();
+				selectedItems.Clear();
 			}
 
-			foreach ( TimeLineGroupRow r in aao )
+			foreach ( TimeLineGroupRow r in groupRows )
 			{
 				if ( r.Group.Index == row.c() )
 				{
@@ -626,7 +626,7 @@ namespace Janus.Windows.TimeLine
 
 		internal void q( TimeLineItem item )
 		{
-			if ( aca )
+			if ( allowMultiSelect )
 			{
 				// Same modifier rule: Ctrl alone or Alt alone toggles item.Selected and leaves
 				// other entries untouched.
@@ -638,11 +638,11 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			// With item.akg set and exactly one entry in abf, the selection is kept as it is, and
+			// With item.akg set and exactly one entry in selectedItems, the selection is kept as it is, and
 			// p(item) is called only when AllowEdit is true.
 			if ( item.akg )
 			{
-				if ( abf.Count == 1 )
+				if ( selectedItems.Count == 1 )
 				{
 					if ( AllowEdit )
 					{
@@ -653,11 +653,11 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			if ( abf != null )
+			if ( selectedItems != null )
 			{
-				abf.Clear();
+				selectedItems.Clear();
 			}
-			// abf is emptied before a(item), so earlier entries are dropped.
+			// selectedItems is emptied before a(item), so earlier entries are dropped.
 			this.a( item );
 			base.Invalidate();
 		} 
@@ -694,7 +694,7 @@ namespace Janus.Windows.TimeLine
 								// example, an indent of 20 and row.c() of 2 give Left + 40, and
 								// only points strictly between that and that plus RowHeaderWidth
 								// count.
-								int left = ClientRectangle.Left + ael * row.c();
+								int left = ClientRectangle.Left + groupIndent * row.c();
 								if ( pt.X > left && pt.X < left + RowHeaderWidth )
 								{
 									row.a().a().a( !row.a().a().a() );
@@ -766,13 +766,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				// While adb is set and acy is not Move, SizeWE is returned without a hit test.
+				// While resizingItem is set and dragType is not Move, SizeWE is returned without a hit test.
 				// Otherwise the getter hit-tests the item under the cursor on every read.
-				if ( adb && acy != ItemDragType.Move )
+				if ( resizingItem && dragType != ItemDragType.Move )
 				{
 					return Cursors.SizeWE;
 				}
-				else if ( yk != AllowItemDrag.None )
+				else if ( allowItemDrag != AllowItemDrag.None )
 				{
 					Point pt = PointToClient( Cursor.Position );
 					TimeLineItem item = this.GetItemAt( pt.X, pt.Y );
@@ -789,7 +789,7 @@ namespace Janus.Windows.TimeLine
 							bounds.Width = 10;
 						}
 
-						if ( bounds.Contains( pt.X, pt.Y ) && ( yk & AllowItemDrag.Resize ) != 0 )
+						if ( bounds.Contains( pt.X, pt.Y ) && ( allowItemDrag & AllowItemDrag.Resize ) != 0 )
 						{
 							if ( pt.X >= bounds.Right - 5 )
 							{
@@ -802,7 +802,7 @@ namespace Janus.Windows.TimeLine
 						}
 						// SizeAll shows anywhere on the item outside the edge zones, or anywhere
 						// at all when resizing is not allowed.
-						if ( ( yk & AllowItemDrag.Move ) != 0 )
+						if ( ( allowItemDrag & AllowItemDrag.Move ) != 0 )
 						{
 							return Cursors.SizeAll;
 						}
@@ -826,7 +826,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adr;
+				return defaultGroupMode;
 			}
 			set
 			{
@@ -842,9 +842,9 @@ namespace Janus.Windows.TimeLine
 					value = GroupMode.Expanded;
 				}
 
-				if ( adr != value )
+				if ( defaultGroupMode != value )
 				{
-					adr = value;
+					defaultGroupMode = value;
 					M();
 				}
 			}
@@ -860,7 +860,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return ads;
+				return backgroundImageDrawMode;
 			}
 			set
 			{
@@ -876,9 +876,9 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidOperationException( "?31,24,30,25,27,30,37;ߜݛۓی렊ꌛݡ륞녟렌몑箾뭛絖ꝍ렋렝뗞ퟩাힾߜػ黼翼齣ꚞ牣꿸柀簆ʐԖاத᳦⅞Ƞৼࡴᝄ萨ࡘᶚנػ㴼鸾ڒྨ쁘䖟፴ප敮ン䦲뜗響֥ࠩ⺟蚼ܝ蔦酤܊Ƥ⭨곓ቫɶ߉鯧⣩৔넊Փਚԓ㚽䵧䉒灢ⓐ▀ቖ䒂톹ﳅ䵁୵Ш쬦窌겄䵾ꦔ썎霃梜蔥䡴횘勽溳畒貑ਣ⹣༅聘厔࢛﬿ࡪ攅湸쯵ᄘݹ掳㌃ᴈގ଄Ֆߕߋɹ퓝Տ◽劈泞㲠뾃雡瘶෋翧䙔璵騬셛ใ෯峱਩붿侸쟐쵫쩵歹廪˂Ꭵ茰凳沷牣얳关ť峤ᅣᾰ蓹Ĝ폴՛ёࢨ⹺㛿폣氛舞࢚႑䴣℡骂Ԗޔᅴꩄ輇攀뾋ŝ뀖ぷƦ벳嘉玧痃䵧ⴂ梓苴몷磵拼⠞勺얤㕳摣ੵ튃ꓡ鲖끍啭ɑꌕ㡔攄◽ᥝ血絉絽㪾孷➜쀞⹹ֳ窪敁聍跱ਹ쁓燳洛ⰼ圐滄㪪籬᱉׾o๚鋞篭栠爽븨鋣ໞ䐆煻褲弝ΦѾ滴赽䆅皠꼾殿ጞ歶꿖絚欐⻂㮚훰Ή뜯枃ꢍ蓃몊藞麘籂ほ꬞蛠랅騛畛ging by simple or scaled" );
 				}
 
-				if ( value != ads )
+				if ( value != backgroundImageDrawMode )
 				{
-					ads = value;
+					backgroundImageDrawMode = value;
 					base.Invalidate();
 				}
 			}
@@ -892,7 +892,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// The 8:00 default must match ResetWorkStartTime. WorkStartTime and WorkEndTime are
 			// never checked against each other.
-			return !adt.Equals( new TimeSpan( 8, 0, 0 ) );
+			return !dayStart.Equals( new TimeSpan( 8, 0, 0 ) );
 		}
 
 		/// <summary>
@@ -913,13 +913,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adt;
+				return dayStart;
 			}
 			set
 			{
-				if ( adt != value )
+				if ( dayStart != value )
 				{
-					adt = value;
+					dayStart = value;
 					base.Invalidate();
 				}
 			}
@@ -932,7 +932,7 @@ namespace Janus.Windows.TimeLine
 		public bool ShouldSerializeWorkEndTime()
 		{
 			// The 17:00 default must match ResetWorkEndTime.
-			return !adu.Equals( new TimeSpan( 17, 0, 0 ) );
+			return !dayEnd.Equals( new TimeSpan( 17, 0, 0 ) );
 		}
 
 		/// <summary>
@@ -953,13 +953,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adu;
+				return dayEnd;
 			}
 			set
 			{
-				if ( adu != value )
+				if ( dayEnd != value )
 				{
-					adu = value;
+					dayEnd = value;
 					base.Invalidate();
 				}
 			}
@@ -978,20 +978,20 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adv;
+				return workWeekStart;
 			}
 			set
 			{
-				if ( adv != value )
+				if ( workWeekStart != value )
 				{
 					// Empty is rejected with ArgumentException, but the check runs only when value
-					// differs from adv. The default combines Monday to Friday as flags.
+					// differs from workWeekStart. The default combines Monday to Friday as flags.
 					if ( value == DayOfWeek.Empty )
 					{
 						throw new ArgumentException();
 					}
 
-					adv = value;
+					workWeekStart = value;
 					base.Invalidate();
 				}
 			}
@@ -1008,7 +1008,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adw;
+				return selectedFormatStyle;
 			}
 		}
 
@@ -1019,7 +1019,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>A boolean value indicating if the property value should be serialized.</returns>
 		public bool ShouldSerializeSelectedFormatStyle()
 		{
-			return adw.ShouldSerialize();
+			return selectedFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1029,9 +1029,9 @@ namespace Janus.Windows.TimeLine
 		{
 			// Reset and repaint happen only when the style reports settings that differ from its
 			// defaults.
-			if ( adw.ShouldSerialize() )
+			if ( selectedFormatStyle.ShouldSerialize() )
 			{
-				adw.Reset();
+				selectedFormatStyle.Reset();
 				base.Invalidate();
 			}
 		}
@@ -1046,13 +1046,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adx;
+				return hideSelection;
 			}
 			set
 			{
-				if ( adx != value )
+				if ( hideSelection != value )
 				{
-					adx = value;
+					hideSelection = value;
 					base.Invalidate();
 				}
 			}
@@ -1069,7 +1069,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return ady;
+				return selectedInactiveFormatStyle;
 			}
 		}
 
@@ -1080,7 +1080,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>A boolean value indicating if the property value should be serialized.</returns>
 		public bool ShouldSerializeSelectedInactiveFormatStyle()
 		{
-			return ady.ShouldSerialize();
+			return selectedInactiveFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1088,9 +1088,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResetSelectedInactiveFormatStyle()
 		{
-			if ( ady.ShouldSerialize() )
+			if ( selectedInactiveFormatStyle.ShouldSerialize() )
 			{
-				ady.Reset();
+				selectedInactiveFormatStyle.Reset();
 				base.Invalidate();
 			}
 		}
@@ -1106,7 +1106,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return adz;
+				return itemFormatStyle;
 			}
 		}
 
@@ -1121,7 +1121,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aea;
+				return timeLineFormatStyle;
 			}
 		}
 
@@ -1136,7 +1136,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aeb;
+				return workingTimeFormatStyle;
 			}
 		}
 
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if any of the subproperties has changed, false otherwise.</returns>
 		public bool ShouldSerializeItemsFormatStyle()
 		{
-			return this.adz.ShouldSerialize();
+			return this.itemFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1155,9 +1155,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResetItemsFormatStyle()
 		{
-			if ( this.adz.ShouldSerialize() )
+			if ( this.itemFormatStyle.ShouldSerialize() )
 			{
-				this.adz.Reset();
+				this.itemFormatStyle.Reset();
 				base.Invalidate();
 			}
 		}
@@ -1176,7 +1176,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aec;
+				return topTier;
 			}
 		}
 
@@ -1190,7 +1190,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aed;
+				return middleTier;
 			}
 		}
 
@@ -1204,7 +1204,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aee;
+				return bottomTier;
 			}
 		}
 
@@ -1218,18 +1218,18 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aef;
+				return timescaleTiers;
 			}
 			set
 			{
-				if ( aef != value )
+				if ( timescaleTiers != value )
 				{
 					// a(value) decides which tier counts are accepted. A rejected value throws
-					// ArgumentException and aef keeps its value. P() runs only after aef is
+					// ArgumentException and timescaleTiers keeps its value. P() runs only after timescaleTiers is
 					// updated.
 					if ( a( value ) )
 					{
-						aef = value;
+						timescaleTiers = value;
 						P(); 
 					}
 					else
@@ -1259,7 +1259,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aeg;
+				return lowerScaleTierFormatStyle;
 			}
 		}
 
@@ -1274,7 +1274,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aeh;
+				return upperScaleTiersFormatStyle;
 			}
 		}
 
@@ -1284,7 +1284,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if the property should be persisted, false otherwise.</returns>
 		public bool ShouldSerializeLowerScaleTierFormatStyle()
 		{
-			return aeg.ShouldSerialize();
+			return lowerScaleTierFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1292,9 +1292,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResetLowerScaleTierFormatStyle()
 		{
-			if ( aeg.ShouldSerialize() )
+			if ( lowerScaleTierFormatStyle.ShouldSerialize() )
 			{
-				aeg.Reset();
+				lowerScaleTierFormatStyle.Reset();
 			}
 		}
 
@@ -1304,7 +1304,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if the property should be persisted, false otherwise.</returns>
 		public bool ShouldSerializeUpperScaleTiersFormatStyle()
 		{
-			return aeh.ShouldSerialize();
+			return upperScaleTiersFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1312,9 +1312,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResetUpperScaleTiersFormatStyle()
 		{
-			if ( aeh.ShouldSerialize() )
+			if ( upperScaleTiersFormatStyle.ShouldSerialize() )
 			{
-				aeh.Reset();
+				upperScaleTiersFormatStyle.Reset();
 			}
 		}
 
@@ -1328,7 +1328,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aei;
+				return itemsBarFormatStyle;
 			}
 		}
 
@@ -1338,7 +1338,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if the property should be persisted, false otherwise.</returns>
 		public bool ShouldSerializeItemsBarFormatStyle()
 		{
-			return aei.ShouldSerialize();
+			return itemsBarFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1346,9 +1346,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResetItemsBarFormatStyle()
 		{
-			if ( aei.ShouldSerialize() )
+			if ( itemsBarFormatStyle.ShouldSerialize() )
 			{
-				aei.Reset();
+				itemsBarFormatStyle.Reset();
 				base.Invalidate();
 			}
 		}
@@ -1364,7 +1364,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aej;
+				return rowHeadersFormatStyle;
 			}
 		}
 
@@ -1378,7 +1378,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aek;
+				return groupRowFormatStyle;
 			}
 		}
 
@@ -1387,7 +1387,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		/// <returns>True if the property should be persisted, false otherwise.</returns>
 		public bool ShouldSerializeGroupRowsFormatStyle() {
-			return aek.ShouldSerialize();
+			return groupRowFormatStyle.ShouldSerialize();
 		}
 
 		/// <summary>
@@ -1397,7 +1397,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if ( this.ShouldSerializeGroupRowsFormatStyle() )
 			{
-				this.aek.Reset();
+				this.groupRowFormatStyle.Reset();
 				base.Invalidate();
 			}
 		}
@@ -1416,20 +1416,20 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return ael;
+				return groupIndent;
 			}
 			set
 			{
-				if ( ael != value )
+				if ( groupIndent != value )
 				{
-					// Values under 14 throw ArgumentOutOfRangeException. ael also sets the
+					// Values under 14 throw ArgumentOutOfRangeException. groupIndent also sets the
 					// row-header hit range in OnDoubleClick.
 					if ( value < 14 )
 					{
 						throw new ArgumentOutOfRangeException( "\x0b\x05\x16\x0e\x13\x02\x05\x17\x0e\x13\x00\x16\x00\x0b\x19\x02\x0e\x13\x00\x16" +
 							"\x00\x17\x00\x02\x13\x00\x11\x0e\x02\x16\x05\x0e\x16\x00\x11\x0c\x02\x14\x00\x17\x0e\x19\x15\x02\x16\x05\x0e\x16\x00\x11\x0c\x02\x17\x0e" + "\x02\x19\x15\x02\x14\x05\x09\x06" );
 					}
-					ael = value;
+					groupIndent = value;
 					base.Invalidate();
 				}
 			}
@@ -1437,8 +1437,8 @@ namespace Janus.Windows.TimeLine
 
 		internal bool b( ThemedArea area )
 		{
-			// Any bit shared between area and ThemedAreas counts, but only while acm is set.
-			if ( acm && ( ThemedAreas & area ) != 0 )
+			// Any bit shared between area and ThemedAreas counts, but only while isThemed is set.
+			if ( isThemed && ( ThemedAreas & area ) != 0 )
 			{
 				return true;
 			}
@@ -1456,7 +1456,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aem;
+				return appearance;
 			}
 			set
 			{
@@ -1467,9 +1467,9 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidEnumArgumentException();
 				}
 
-				if ( aem != value )
+				if ( appearance != value )
 				{
-					aem = value;
+					appearance = value;
 					base.Invalidate();
 				}
 			}
@@ -1485,7 +1485,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aen;
+				return itemsLineStyle;
 			}
 			set
 			{
@@ -1494,9 +1494,9 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidEnumArgumentException();
 				}
 
-				if ( aen != value )
+				if ( itemsLineStyle != value )
 				{
-					aen = value;
+					itemsLineStyle = value;
 					base.Invalidate();
 				}
 			}

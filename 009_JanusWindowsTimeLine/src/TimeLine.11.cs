@@ -17,8 +17,8 @@ namespace Janus.Windows.TimeLine
 		#region Methods
 
 		/// <summary>
-		/// Paints every visible item whose bounds meet viewRectangle, first those in abv, then
-		/// those in acx. Each item gets a freshly merged item style and item bar style.
+		/// Paints every visible item whose bounds meet viewRectangle, first those in paintedItems, then
+		/// those in paintedSelectedItems. Each item gets a freshly merged item style and item bar style.
 		/// </summary>
 		private void CreateBuffers(System.Drawing.Graphics g, 
 			StringFormat stringFormat, 
@@ -27,7 +27,7 @@ namespace Janus.Windows.TimeLine
 			// Captions sit at the bottom of their rectangle. The shared StringFormat is set to
 			// Center again at the end for later drawing.
 			stringFormat.LineAlignment = StringAlignment.Far;
-			TimeLineFormatStyle newFormatStyle = new TimeLineFormatStyle(adz, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+			TimeLineFormatStyle newFormatStyle = new TimeLineFormatStyle(itemFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
 			TimeLineFormatStyle newItemBarFormatStyle = new TimeLineFormatStyle(ItemsBarFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
 
 			TimeLineFormatStyle tlfsItem;
@@ -41,7 +41,7 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle tlfsItemBarMerged;
 			Rectangle rectClient = this.ClientRectangle;
 			drawFromItem = GetColumnIndexByX(rectClient.Left);
-			foreach (TimeLineItem currentItem in abv)
+			foreach (TimeLineItem currentItem in paintedItems)
 			{
 				if (currentItem.Visible)
 				{
@@ -68,7 +68,7 @@ namespace Janus.Windows.TimeLine
 						// Conditions are applied in collection order, so a later match overrides
 						// an earlier one. The last enabled match whose ImageIndex is not -1
 						// supplies the image.
-						foreach (TimeLineFormatCondition tlfsToMerge in aeq)
+						foreach (TimeLineFormatCondition tlfsToMerge in formatConditions)
 						{
 							if (tlfsToMerge.Enabled)
 							{
@@ -122,9 +122,9 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			if (acx != null && acx.Count > 0)
+			if (paintedSelectedItems != null && paintedSelectedItems.Count > 0)
 			{
-				foreach (TimeLineItem currentItem in acx)
+				foreach (TimeLineItem currentItem in paintedSelectedItems)
 				{
 					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.Bounds));
 					if (!rMerged.IsEmpty)
@@ -135,7 +135,7 @@ namespace Janus.Windows.TimeLine
 						tlfsMerged = tlfsItem;
 						tlfsItemBarMerged = tlfsItemBar;
 						imageIndex = -1; //Reset value.
-						foreach (TimeLineFormatCondition tlfsToMerge in aeq)
+						foreach (TimeLineFormatCondition tlfsToMerge in formatConditions)
 						{
 							if (tlfsToMerge.Enabled)
 							{
@@ -163,7 +163,7 @@ namespace Janus.Windows.TimeLine
 						tlfsItemBar = tlfsItemBarMerged;
 
 						// In this loop the item's own styles are merged after the conditions, so
-						// they win over conditional formatting. In the loop over abv above, the
+						// they win over conditional formatting. In the loop over paintedItems above, the
 						// conditions are merged last and win over the item's styles.
 						if (currentItem.FormatStyle != null && !currentItem.FormatStyle.IsEmpty)
 						{
@@ -233,19 +233,19 @@ namespace Janus.Windows.TimeLine
 			Rectangle itemLocation = Utilities.ToRectangle(currentItem.Bounds);
 			Rectangle defaultItemLocation = itemLocation;
 			// An unfocused control highlights selected items only with HighlightInactive. The
-			// focused style adw is used when the control has focus or when HideSelection is Never.
+			// focused style selectedFormatStyle is used when the control has focus or when HideSelection is Never.
 			if (currentItem.Selected == true)
 			{
-				if ((ContainsFocus == false) && (adx != HideSelection.Never))
+				if ((ContainsFocus == false) && (hideSelection != HideSelection.Never))
 				{
-					if (adx == HideSelection.HighlightInactive)
+					if (hideSelection == HideSelection.HighlightInactive)
 					{
-						tlfsItem = tlfsItem.Merge(ady);
+						tlfsItem = tlfsItem.Merge(selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					tlfsItem = tlfsItem.Merge(adw);
+					tlfsItem = tlfsItem.Merge(selectedFormatStyle);
 				}
 			}
 			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.Bounds);
@@ -261,9 +261,9 @@ namespace Janus.Windows.TimeLine
 			{
 				this.DrawBackgroundImage(g, rItemBounds, tlfsItem.BackgroundImage, tlfsItem.BackgroundImageDrawMode, viewRectangle);
 			}
-			// The item bar is painted only for items with a positive Duration and only while abx
+			// The item bar is painted only for items with a positive Duration and only while showItemsDurationBar
 			// is set.
-			if (currentItem.Duration > 0 && abx)
+			if (currentItem.Duration > 0 && showItemsDurationBar)
 			{
 				PaintItemBackground(g, currentItem, tlfsItemBar, viewRectangle);
 			}
@@ -298,7 +298,7 @@ namespace Janus.Windows.TimeLine
 			}
 			string caption = "";
 
-			if (aby && currentItem.HasCaption && defaultItemLocation.Width > 0)
+			if (showLabel && currentItem.HasCaption && defaultItemLocation.Width > 0)
 			{
 				caption = GetItemCaption(currentItem);
 				if (foreColorBrush != null)
@@ -351,17 +351,17 @@ namespace Janus.Windows.TimeLine
 			{
 				return;
 			}
-			Pen pen = new Pen(afd);
+			Pen pen = new Pen(gridLineColor);
 			bool areaIsThemed = IsThemed(ThemedArea.GridLines);
-			// Without acp there is nothing to take themed colors from, so the plain pen is used.
-			if (areaIsThemed == true && acp == null)
+			// Without dragHelper there is nothing to take themed colors from, so the plain pen is used.
+			if (areaIsThemed == true && dragHelper == null)
 			{
 				areaIsThemed = false;
 			}
 			VisualStyle visualStyle = this.GetVisualStyle(ThemedArea.GridLines);
 			if (areaIsThemed == true)
 			{
-				pen = acp.GetPenColor(visualStyle);
+				pen = dragHelper.GetPenColor(visualStyle);
 			}
 			if (this.GridLineStyle == GridLineStyle.SmallDots)
 			{
@@ -370,16 +370,16 @@ namespace Janus.Windows.TimeLine
 
 			if (GridLines == GridLines.Vertical || GridLines == GridLines.Both)
 			{
-				int currentPosition = (int)abr;
+				int currentPosition = (int)columnWidth;
 
 				int top = r.Top + ColumnsLabelBarHeight + 1;
 				int bottom = r.Bottom;
 
-				// yh must be positive or this loop never ends.
+				// intervalWidth must be positive or this loop never ends.
 				while (currentPosition <= r.Right)
 				{
 					g.DrawLine(pen, currentPosition, top, currentPosition, bottom);
-					currentPosition += yh;
+					currentPosition += intervalWidth;
 				}
 			}
 
@@ -410,7 +410,7 @@ namespace Janus.Windows.TimeLine
 			 StringFormat stringFormat,
 			 Rectangle viewRectangle)
 		{
-			if (aap == null || aap.Count == 0)
+			if (visibleRows == null || visibleRows.Count == 0)
 			{
 				return;
 			}
@@ -420,36 +420,36 @@ namespace Janus.Windows.TimeLine
 			bool groupRowIsThemed = IsThemed(ThemedArea.GroupRows);
 			bool rowHeaderIsThemed = IsThemed(ThemedArea.RowHeader);
 			TimeLineFormatStyle defaultRowHeaderStyle = new TimeLineFormatStyle(
-				aej, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+				rowHeadersFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
 
 			TimeLineFormatStyle defaultGroupRowStyle = new TimeLineFormatStyle(
-				aek, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+				groupRowFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
 
 			TimeLineGroup rowProperties = null;
 
 			VisualStyle visualStyleGroupRow = GetVisualStyle(ThemedArea.GroupRows);
 			VisualStyle visualStyleRowHeader = GetVisualStyle(ThemedArea.RowHeader);
 
-			foreach (RowInfo currentRow in aap)
+			foreach (RowInfo currentRow in visibleRows)
 			{
 				// Rows below the client area get empty bounds so they keep no stale position.
 				if (rowTop > ClientRectangle.Bottom)
 				{
 					currentRow.SetBounds(Rectangle.Empty);
 				}
-				else if (currentRow.RowNumber >= aeo.RowNumber)
+				else if (currentRow.RowNumber >= topRow.RowNumber)
 				{
 					if (currentRow.Type == RowType.Group)
 					{
-						rowProperties = yz[currentRow.ParentRow.ItemGroup.Level];
+						rowProperties = groups[currentRow.ParentRow.ItemGroup.Level];
 						PaintGroupRow(g, ClientRectangle, rowTop, currentRow, 
 							stringFormat, previousRow, groupRowIsThemed, 
 							visualStyleGroupRow, rowProperties, defaultGroupRowStyle, viewRectangle);
 					}
 					else
 					{
-						// Inner rows are indented by ael pixels per level.
-						int left = this.ClientRectangle.Left + (ael * currentRow.InnerRowLevel);
+						// Inner rows are indented by groupIndent pixels per level.
+						int left = this.ClientRectangle.Left + (groupIndent * currentRow.InnerRowLevel);
 						//Dibujar RowHeader
 						if (currentRow.ParentRow != null)
 						{
@@ -478,13 +478,13 @@ namespace Janus.Windows.TimeLine
 					if (currentRow.ParentRow != null)
 					{
 						// maxY is how many row steps this header row spans. Example: RowHeight 20
-						// and bounds height 57 give maxY 3. With this row at number 5 and aeo at
+						// and bounds height 57 give maxY 3. With this row at number 5 and topRow at
 						// 6, it still reaches into the view, so its header is drawn 19 pixels
 						// above the first row and rowTop is put back afterwards.
 						int maxY = currentRow.Bounds.Height / (RowHeight - 1);
-						if (currentRow.RowNumber + maxY > aeo.RowNumber)
+						if (currentRow.RowNumber + maxY > topRow.RowNumber)
 						{
-							rowTop -= ((aeo.RowNumber - currentRow.RowNumber) * (RowHeight - 1));
+							rowTop -= ((topRow.RowNumber - currentRow.RowNumber) * (RowHeight - 1));
 							//Dibujar RowHeader
 							if (currentRow.ParentRow != null)
 							{
@@ -496,7 +496,7 @@ namespace Janus.Windows.TimeLine
 										defaultGroupRowStyle, viewRectangle);
 								}
 							}
-							rowTop += (aeo.RowNumber - currentRow.RowNumber) * (RowHeight - 1);
+							rowTop += (topRow.RowNumber - currentRow.RowNumber) * (RowHeight - 1);
 						}
 					}
 					currentRow.SetBounds(Rectangle.Empty);
@@ -510,7 +510,7 @@ namespace Janus.Windows.TimeLine
 				if (groupRowIsThemed)
 				{
 					VisualStyle visualStyleBottomLine = GetVisualStyle(ThemedArea.GroupRows);
-					Pen bottomLinePen = acp.GetPenColor(visualStyleBottomLine);
+					Pen bottomLinePen = dragHelper.GetPenColor(visualStyleBottomLine);
 					g.DrawLine(bottomLinePen, ClientRectangle.Left, rowTop + 1, ClientRectangle.Width, rowTop + 1);
 					bottomLinePen.Dispose();
 					bottomLinePen = null;
@@ -537,7 +537,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle vsGroupRow = GetVisualStyle(ThemedArea.GroupRows);
 			if (groupRowIsThemed == true)
 			{
-				pen = acp.GetPenColor(vsGroupRow);
+				pen = dragHelper.GetPenColor(vsGroupRow);
 			}
 			else if (hasBorder)
 			{
@@ -556,12 +556,12 @@ namespace Janus.Windows.TimeLine
 			}
 
 			int lineBottom = top + RowHeight;
-			int divisionSize = level * ael;
+			int divisionSize = level * groupIndent;
 
 
 
-			// With zd set, the last separator sits one pixel further left.
-			if (zd)
+			// With showLastGroupAsRowHeader set, the last separator sits one pixel further left.
+			if (showLastGroupAsRowHeader)
 			{
 				divisionSize -= 1;
 			}
@@ -575,7 +575,7 @@ namespace Janus.Windows.TimeLine
 					Rectangle mergedBackColor = rd;
 					mergedBackColor.Width = r.Width;
 					TimeLineGroup tlg;
-					tlg = yz[level - 1];
+					tlg = groups[level - 1];
 					TimeLineFormatStyle merged = formatStyle;
 					if (tlg.FormatStyle.IsEmpty == false)
 					{
@@ -604,15 +604,15 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle mergedBackColor = rd;
 					mergedBackColor.Width = r.Width;
-					Brush b1 = acp.GetBrush(mergedBackColor, vsGroupRow);
+					Brush b1 = dragHelper.GetBrush(mergedBackColor, vsGroupRow);
 					g.FillRectangle(b1, rd);
 				}
 				// Inner separators are drawn at each level boundary except 0 and the last.
-				// Example: level 3 and ael 20 give lines at 40 and 20. The line at 60, or 59 with
-				// zd, is drawn below and reaches lineBottom.
+				// Example: level 3 and groupIndent 20 give lines at 40 and 20. The line at 60, or 59 with
+				// showLastGroupAsRowHeader, is drawn below and reaches lineBottom.
 				for (int currentLevel = level - 1; currentLevel > 0; currentLevel--)
 				{
-					int left = r.Left + (currentLevel * ael);
+					int left = r.Left + (currentLevel * groupIndent);
 					g.DrawLine(pen, left, top, left, lineBottom - 1);
 				}
 			}
@@ -632,7 +632,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aeq;
+				return formatConditions;
 			}
 		}
         
@@ -645,27 +645,27 @@ namespace Janus.Windows.TimeLine
 		{
 			if (blueGreen == true)
 			{
-				if (aer == null)
-					aer =
+				if (expandedHighlightImage == null)
+					expandedHighlightImage =
 						TimeLineUtils.CreateHighlightButtonImage(backColor, start, end, true);
-				return aer;
+				return expandedHighlightImage;
 			}
-			if (aes == null)
-				aes = Utilities.CreateExpandButtonImage(backColor, start, end, true);
-			return aes;
+			if (expandedGroupImage == null)
+				expandedGroupImage = Utilities.CreateExpandButtonImage(backColor, start, end, true);
+			return expandedGroupImage;
 		}
 
 		internal Image GetCollapsedImage(Color backColor, Color start, Color end, bool blueGreen)
 		{
 			if (blueGreen == true)
 			{
-				if (aet == null)
-					aet = TimeLineUtils.CreateHighlightButtonImage(backColor, start, end, false);
-				return aet;
+				if (collapsedHighlightImage == null)
+					collapsedHighlightImage = TimeLineUtils.CreateHighlightButtonImage(backColor, start, end, false);
+				return collapsedHighlightImage;
 			}
-			if (aeu == null)
-				aeu = Utilities.CreateExpandButtonImage(backColor, start, end, false);
-			return aeu;
+			if (collapsedGroupImage == null)
+				collapsedGroupImage = Utilities.CreateExpandButtonImage(backColor, start, end, false);
+			return collapsedGroupImage;
 		}
 
 		/// <summary>
@@ -726,7 +726,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					acp.DrawRowHeader(g, innerLocation, null, "", showPushed, false, null, false, null, visualStyle);
+					dragHelper.DrawRowHeader(g, innerLocation, null, "", showPushed, false, null, false, null, visualStyle);
 				}
 			}
 
@@ -763,11 +763,11 @@ namespace Janus.Windows.TimeLine
 					{
 						if (expanded == true)
 						{
-							image = this.GetExpandedImage(acp.Office2003BackgroundColor, acp.Office2003ButtonBorderColor, acp.Office2003ButtonGradientColor, isRowHeaderRow);
+							image = this.GetExpandedImage(dragHelper.Office2003BackgroundColor, dragHelper.Office2003ButtonBorderColor, dragHelper.Office2003ButtonGradientColor, isRowHeaderRow);
 						}
 						else
 						{
-							image = this.GetCollapsedImage(acp.Office2003BackgroundColor, acp.Office2003ButtonBorderColor, acp.Office2003ButtonGradientColor, isRowHeaderRow);
+							image = this.GetCollapsedImage(dragHelper.Office2003BackgroundColor, dragHelper.Office2003ButtonBorderColor, dragHelper.Office2003ButtonGradientColor, isRowHeaderRow);
 						}
 					}
 					else
@@ -842,7 +842,7 @@ namespace Janus.Windows.TimeLine
 
 		internal TimeLineGroupRow GetParentRow(TimeLineItem item)
 		{
-			if (yz.Count > 0)
+			if (groups.Count > 0)
 			{
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
@@ -851,7 +851,7 @@ namespace Janus.Windows.TimeLine
 				{
 					parentRow = parentRow.ParentRow.RowInfo;
 				}
-				return this.GetGroupRow(item.GetValue(Groups[yz.Count - 1].Field), yz.Count - 1, parentRow);
+				return this.GetGroupRow(item.GetValue(Groups[groups.Count - 1].Field), groups.Count - 1, parentRow);
 			}
 			return null;
 		}
@@ -860,7 +860,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Matches by level and value. When parentRowInfo is given, only a group row under that
 			// same parent counts. Otherwise the first match is returned.
-			foreach (TimeLineGroupRow currentGroupRow in aao)
+			foreach (TimeLineGroupRow currentGroupRow in groupRows)
 			{
 				if (currentGroupRow.Group.Level == index && Utilities.CompareForGrouping(currentGroupRow.Value, value, null, true) == 0)
 				{
@@ -914,11 +914,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aev;
+				return imageSource;
 			}
 			set
 			{
-				aev = value;
+				imageSource = value;
 			}
 		}
 
@@ -931,9 +931,9 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				if (aew == null)
-					aew = new ImageList();
-				return aew;
+				if (internalImageList == null)
+					internalImageList = new ImageList();
+				return internalImageList;
 			}
 		}
 
@@ -946,13 +946,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aex;
+				return imageList;
 			}
 			set
 			{
-				if (aex != value)
+				if (imageList != value)
 				{
-					aex = value;
+					imageList = value;
 					Invalidate();
 				}
 			}
@@ -960,7 +960,7 @@ namespace Janus.Windows.TimeLine
 
 		/// <summary>
 		/// Precedence: the item's Image, then the index from the item or a condition, then the data
-		/// manager, then the default index abg. A null list or a bad index throws inside the try
+		/// manager, then the default index itemImageIndex. A null list or a bad index throws inside the try
 		/// and yields null.
 		/// </summary>
 		private Image GetImageToDraw(TimeLineItem currentItem, int currentItemImageIndex)
@@ -985,9 +985,9 @@ namespace Janus.Windows.TimeLine
 							return i;
 						}
 					}
-					if (abg != -1)
+					if (itemImageIndex != -1)
 					{
-						return ImageListToUse.Images[abg];
+						return ImageListToUse.Images[itemImageIndex];
 					}
 					return null;
 				}
@@ -1028,10 +1028,10 @@ namespace Janus.Windows.TimeLine
 						return tempWidth;
 					}
 				}
-				if (abg != -1)
+				if (itemImageIndex != -1)
 				{
 					ImageList imageList = ImageListToUse;
-					if (abg < imageList.Images.Count)
+					if (itemImageIndex < imageList.Images.Count)
 					{
 						return imageList.ImageSize.Width;
 					}
@@ -1048,11 +1048,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				if (aev == ImageSource.ExternalImageList)
+				if (imageSource == ImageSource.ExternalImageList)
 				{
-					return aex;
+					return imageList;
 				}
-				return aew;
+				return internalImageList;
 			}
 		}
 
@@ -1060,7 +1060,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aey;
+				return inInit;
 			}
 		}
 
@@ -1068,35 +1068,35 @@ namespace Janus.Windows.TimeLine
 
 		void System.ComponentModel.ISupportInitialize.BeginInit()
 		{
-			aey = true;
+			inInit = true;
 		}
 
 		void System.ComponentModel.ISupportInitialize.EndInit()
 		{
 			// The guard makes an EndInit without BeginInit do nothing.
-			if (aey == true)
+			if (inInit == true)
 			{
-				aey = false;
+				inInit = false;
 				
 				SetDataEvent(
-					this.ym,
-					this.yx,
+					this.dataSource,
+					this.dataMember,
 					true);
 
-				yo = this.yq.ActiveLayout() as TimeLineLayout;
+				currentLayout = this.layouts.ActiveLayout() as TimeLineLayout;
 
-				// The active layout is reapplied only when it is a different object from yp.
-				if ((yo != null) && (yo != yp))
+				// The active layout is reapplied only when it is a different object from defaultLayout.
+				if ((currentLayout != null) && (currentLayout != defaultLayout))
 				{
-					yo.AllowRemove = true;
-					yo.SaveData(this);
+					currentLayout.AllowRemove = true;
+					currentLayout.SaveData(this);
 					LoadLayout();
 				}
 				// Runs after LoadLayout, so the view is built with the loaded layout in place.
 				this.InitializeView();
 
 				OnLayoutLoad(System.EventArgs.Empty);
-				this.SetTimeScaleMode(aef);
+				this.SetTimeScaleMode(timescaleTiers);
 			}
 		}
 
@@ -1113,18 +1113,18 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					if (aev == ImageSource.ExternalImageList)
+					if (imageSource == ImageSource.ExternalImageList)
 					{
-						if (aex != null && groupRow.ImageIndex != -1)
+						if (imageList != null && groupRow.ImageIndex != -1)
 						{
-							return aex.Images[groupRow.ImageIndex];
+							return imageList.Images[groupRow.ImageIndex];
 						}
 					}
 					else
 					{
-						if (aew != null && groupRow.ImageIndex != -1)
+						if (internalImageList != null && groupRow.ImageIndex != -1)
 						{
-							return aew.Images[groupRow.ImageIndex];
+							return internalImageList.Images[groupRow.ImageIndex];
 						}
 					}
 				}
@@ -1170,11 +1170,11 @@ namespace Janus.Windows.TimeLine
 			int groupRowLeft = 0;
 			if (AllowExpandRowHeader == true)
 			{
-				// The 14 pixel button is centered in the ael-wide column, and the caption then
-				// starts 16 pixels in. With ael 20 the button sits 3 pixels from the left, plus
+				// The 14 pixel button is centered in the groupIndent-wide column, and the caption then
+				// starts 16 pixels in. With groupIndent 20 the button sits 3 pixels from the left, plus
 				// the group index.
 				groupButtonBounds = new Rectangle(
-					mergedBounds.Left + ((ael - 14) / 2) + baseRowindex,
+					mergedBounds.Left + ((groupIndent - 14) / 2) + baseRowindex,
 					top + ((RowHeight - 14) / 2),
 					14,
 					14);
@@ -1199,16 +1199,16 @@ namespace Janus.Windows.TimeLine
 
 			if (currentRow.IsSelected)
 			{
-				if ((ContainsFocus == false) && (adx != HideSelection.Never))
+				if ((ContainsFocus == false) && (hideSelection != HideSelection.Never))
 				{
-					if (adx == HideSelection.HighlightInactive)
+					if (hideSelection == HideSelection.HighlightInactive)
 					{
-						defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(ady);
+						defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(adw);
+					defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(selectedFormatStyle);
 				}
 			}
 
@@ -1221,7 +1221,7 @@ namespace Janus.Windows.TimeLine
 			Pen pen = null;
 			if (rowHeaderIsThemed)
 			{
-				pen = acp.GetPenColor(visualStyle);
+				pen = dragHelper.GetPenColor(visualStyle);
 			}
 			else if (defaultRowHeaderStyle.BackColorGradient.IsEmpty == false)
 			{
@@ -1234,7 +1234,7 @@ namespace Janus.Windows.TimeLine
 
 			if (rowHeaderIsThemed == true && currentRow.IsSelected == false)
 			{
-				acp.DrawRowHeader(g, mergedBounds, null, "", false, false, null, false, null, visualStyle);
+				dragHelper.DrawRowHeader(g, mergedBounds, null, "", false, false, null, false, null, visualStyle);
 				if (visualStyle == VisualStyle.Office2003)
 				{
 					// Draws light edges one pixel inside the top and left. The bounds are restored
@@ -1268,7 +1268,7 @@ namespace Janus.Windows.TimeLine
 				{
 					gradientColor = defaultRowHeaderStyle.BackColorGradient;
 				}
-				HeaderButtonPainter.Draw(g, mergedBounds, false, false, aem, gradientColor, bBackColor);
+				HeaderButtonPainter.Draw(g, mergedBounds, false, false, appearance, gradientColor, bBackColor);
 			}
            
 			if (previousRow != null)
@@ -1324,7 +1324,7 @@ namespace Janus.Windows.TimeLine
 			{
 				DrawExpanderButton(g,
 					groupButtonBounds,
-					aem,
+					appearance,
 					defaultRowHeaderStyle,
 					visualStyle,
 					currentRow.Info.IsExpanded,

@@ -19,7 +19,7 @@ namespace Janus.Windows.TimeLine
 		#region Internal methods
 		/// <summary>
 		/// Draws one group row. group.Index sets the indent depth: each level moves the row right
-		/// by ael pixels. With ael = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
+		/// by groupIndent pixels. With groupIndent = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
 		/// sits at x + 45.
 		/// </summary>
 		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
@@ -28,9 +28,9 @@ namespace Janus.Windows.TimeLine
 			int num = group.Index;
 			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
 			
-			int num2 = rectangle.Left + this.ael * num;
+			int num2 = rectangle.Left + this.groupIndent * num;
 			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
-			Rectangle rect3 = new Rectangle(num2 + (this.ael - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
+			Rectangle rect3 = new Rectangle(num2 + (this.groupIndent - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
 			jnsq.a(rect2);
 			jnsq.c(rect3);
 			TimeLineFormatStyle formatStyle2 = formatStyle;
@@ -50,26 +50,26 @@ namespace Janus.Windows.TimeLine
 			if (jnsq.a())
 			{
 				// The selection style applies when the control has focus or HideSelection is
-				// Highlight. An unfocused control uses ady only with HighlightInactive and
+				// Highlight. An unfocused control uses selectedInactiveFormatStyle only with HighlightInactive and
 				// otherwise shows no highlight.
-				if (!base.ContainsFocus && this.adx != HideSelection.Highlight)
+				if (!base.ContainsFocus && this.hideSelection != HideSelection.Highlight)
 				{
-					if (this.adx == HideSelection.HighlightInactive)
+					if (this.hideSelection == HideSelection.HighlightInactive)
 					{
-						formatStyle2 = formatStyle2.aqz(this.ady);
+						formatStyle2 = formatStyle2.aqz(this.selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					formatStyle2 = formatStyle2.aqz(this.adw);
+					formatStyle2 = formatStyle2.aqz(this.selectedFormatStyle);
 				}
 			}
-			Rectangle rectangle2 = new Rectangle(num2 + this.ael + 5, rect2.Top, rect2.Width - num2 + 1, this.RowHeight);
+			Rectangle rectangle2 = new Rectangle(num2 + this.groupIndent + 5, rect2.Top, rect2.Width - num2 + 1, this.RowHeight);
 			Rectangle rectangle3 = rectangle2;
 			Pen pen = null;
 			if (isGroupSelected)
 			{
-				pen = this.acp.a(visualStyle);
+				pen = this.dragHelper.a(visualStyle);
 			}
 			else if (!formatStyle2.BackColorGradient.IsEmpty)
 			{
@@ -109,19 +109,19 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle rectangle6 = rectangle4;
 					rectangle6.Width = rectangle.Width;
-					graphics.FillRectangle(this.acp.a(rectangle6, visualStyle), rectangle4);
+					graphics.FillRectangle(this.dragHelper.a(rectangle6, visualStyle), rectangle4);
 				}
 				// Separators go between ancestor indent columns only: none at the left edge (i =
 				// 0), and the row's own left border is drawn at 133.
 				for (int i = num - 1; i > 0; i--)
 				{
-					int num3 = rectangle.Left + i * this.ael;
+					int num3 = rectangle.Left + i * this.groupIndent;
 					graphics.DrawLine(pen, num3, number, num3, number + this.RowHeight - 1);
 				}
 			}
 			if (isGroupSelected && !jnsq.a())
 			{
-				graphics.FillRectangle(this.acp.a(rect2, visualStyle), rect2);
+				graphics.FillRectangle(this.dragHelper.a(rect2, visualStyle), rect2);
 			}
 			else
 			{
@@ -174,7 +174,7 @@ namespace Janus.Windows.TimeLine
 			{
 				timeLineFormatStyle.ForeColor = this.ForeColor;
 			}
-			this.a(graphics, rect3, this.aem, timeLineFormatStyle, visualStyle, jnsq.c(), false, isGroupSelected, jnsq.b());
+			this.a(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.c(), false, isGroupSelected, jnsq.b());
 			formatStyle2.aqy();
 			timeLineFormatStyle.aqy();
 		}
@@ -187,13 +187,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.aez;
+				return this.calendarWeekRule;
 			}
 			set
 			{
-				if (this.aez != value)
+				if (this.calendarWeekRule != value)
 				{
-					this.aez = value;
+					this.calendarWeekRule = value;
 					base.Invalidate();
 				}
 			}
@@ -207,13 +207,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afa;
+				return this.firstDayOfWeek;
 			}
 			set
 			{
-				if (this.afa != value)
+				if (this.firstDayOfWeek != value)
 				{
-					this.afa = value;
+					this.firstDayOfWeek = value;
 				}
 			}
 		}
@@ -349,7 +349,7 @@ namespace Janus.Windows.TimeLine
 		private System.DateTime c(System.DateTime A0)
 		{
 			int num = this.a(A0.DayOfWeek);
-			int num2 = this.b(this.afa);
+			int num2 = this.b(this.firstDayOfWeek);
 			int num3 = 7;
 			if (num > num2)
 			{
@@ -447,7 +447,7 @@ namespace Janus.Windows.TimeLine
 					System.Globalization.DateTimeFormatInfo currentInfo = System.Globalization.DateTimeFormatInfo.CurrentInfo;
 					System.DayOfWeek dayOfWeek = Utilities.ConvertToSystemDayOfWeek(this.FirstDayOfWeek);
 					int weekOfYear = currentInfo.Calendar.GetWeekOfYear(startTime, this.WeekRule, dayOfWeek);
-					text = this.afg + ' ' + weekOfYear + " - ";
+					text = this.weekText + ' ' + weekOfYear + " - ";
 				}
 				// A CustomFormat that DateTime.ToString rejects would throw here; the raw format
 				// string is shown instead.
@@ -461,7 +461,7 @@ namespace Janus.Windows.TimeLine
 				}
 				float width = graphics.MeasureString(text, timescale.Font, 0, format).Width + 1f;
 				// A label wider than its cell is clipped to the cell and gets no marker. Otherwise
-				// it is moved left when needed so it ends aco pixels before the next boundary.
+				// it is moved left when needed so it ends topTierCharWidth pixels before the next boundary.
 				if (width > incrementColWidth)
 				{
 					empty = new RectangleF(num, (float) rectangle.Top, num2 - num, (float) rectangle.Height);
@@ -469,9 +469,9 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					if (width >= ((num2 - this.aco) - num))
+					if (width >= ((num2 - this.topTierCharWidth) - num))
 					{
-						num = (num2 - width) - this.aco;
+						num = (num2 - width) - this.topTierCharWidth;
 					}
 					empty = new RectangleF(num, (float) rectangle.Top, width, (float) rectangle.Height);
 					// The marker square is half the tier height plus 2, placed right after the
@@ -486,7 +486,7 @@ namespace Janus.Windows.TimeLine
 				num = num2;
 				startTime = time;
 				baseTime = time;
-				if (drawNewTimes && this.yl)
+				if (drawNewTimes && this.dropDownNavigator)
 				{
 					hs.a(graphics, zero, formatStyle.arb(this.ForeColor));
 				}
@@ -503,13 +503,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afb;
+				return this.gridLines;
 			}
 			set
 			{
-				if (this.afb != value)
+				if (this.gridLines != value)
 				{
-					this.afb = value;
+					this.gridLines = value;
 					base.Invalidate();
 				}
 			}
@@ -523,7 +523,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afc;
+				return this.gridLineStyle;
 			}
 			set
 			{
@@ -532,9 +532,9 @@ namespace Janus.Windows.TimeLine
 				{
                     throw new InvalidEnumArgumentException();
 				}
-				if (this.afc != value)
+				if (this.gridLineStyle != value)
 				{
-					this.afc = value;
+					this.gridLineStyle = value;
 					base.Invalidate();
 				}
 			}
@@ -547,7 +547,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afd;
+				return this.gridLineColor;
 			}
 			set
 			{
@@ -556,9 +556,9 @@ namespace Janus.Windows.TimeLine
 				{
 					throw new System.ArgumentException();
 				}
-				if (!this.afd.Equals(value))
+				if (!this.gridLineColor.Equals(value))
 				{
-					this.afd = value;
+					this.gridLineColor = value;
 					base.Invalidate();
 				}
 			}
@@ -576,7 +576,7 @@ namespace Janus.Windows.TimeLine
 		public bool ShouldSerializeGridLineColor()
 		{
 			Color dark = System.Drawing.SystemColors.ControlDark;
-			return !this.afd.Equals(dark);
+			return !this.gridLineColor.Equals(dark);
 		}
 
 
@@ -590,13 +590,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afe;
+				return this.yearText;
 			}
 			set
 			{
-				if (this.afe != value)
+				if (this.yearText != value)
 				{
-					this.afe = value;
+					this.yearText = value;
 					base.Invalidate();
 				}
 			}
@@ -609,13 +609,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.aff;
+				return this.showWeekNumbers;
 			}
 			set
 			{
-				if (this.aff != value)
+				if (this.showWeekNumbers != value)
 				{
-					this.aff = value;
+					this.showWeekNumbers = value;
 					this.P();
 				}
 			}
@@ -629,49 +629,49 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afg;
+				return this.weekText;
 			}
 			set
 			{
-				if (this.afg != value)
+				if (this.weekText != value)
 				{
-					this.afg = value;
+					this.weekText = value;
 					base.Invalidate();
 				}
 			}
 		}
 		/// <summary>
-		/// Computes the selected range's rectangle. X is the selection start's offset from acc,
-		/// scaled by yh and shifted by the client left edge. Width counts whole years or months as
-		/// yh each and adds the day fraction. For example, 10 to 20 March with yh = 60 adds (20 -
+		/// Computes the selected range's rectangle. X is the selection start's offset from visibleStartPixel,
+		/// scaled by intervalWidth and shifted by the client left edge. Width counts whole years or months as
+		/// intervalWidth each and adds the day fraction. For example, 10 to 20 March with intervalWidth = 60 adds (20 -
 		/// 10 + 1) / 31 * 60, about 21.3 px.
 		/// </summary>
 		private RectangleF a(Rectangle r)
 		{
-			double num = ((this.a(this.abt, this.adp.Start) - this.acc) * this.yh) + this.ClientRectangle.Left;
+			double num = ((this.a(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
 			double num2 = 0.0;
 			if (this.BottomTier.Interval == TimeLineInterval.Year)
 			{
-				num2 = (this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * (float) this.yh;
+				num2 = (this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * (float) this.intervalWidth;
 				if (this.SelectedRange.End.DayOfYear != this.SelectedRange.Start.DayOfYear)
 				{
-					num2 += (((float) ((this.SelectedRange.End.DayOfYear - this.SelectedRange.Start.DayOfYear) + 1)) / (float) DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(SelectedRange.End.Year)) * (float) this.yh;				
+					num2 += (((float) ((this.SelectedRange.End.DayOfYear - this.SelectedRange.Start.DayOfYear) + 1)) / (float) DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(SelectedRange.End.Year)) * (float) this.intervalWidth;				
 				}
 			}
 			else if (this.BottomTier.Interval == TimeLineInterval.Month)
 			{
-				num2 = ((this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * 12) * (float) this.yh;
-				num2 += (this.SelectedRange.End.Month - this.SelectedRange.Start.Month) * (float) this.yh;
+				num2 = ((this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * 12) * (float) this.intervalWidth;
+				num2 += (this.SelectedRange.End.Month - this.SelectedRange.Start.Month) * (float) this.intervalWidth;
 				// When the start and end fall on the same day of the month, only whole months
 				// count, with no day fraction.
 				if (this.SelectedRange.End.Day != this.SelectedRange.Start.Day)
 				{
-					num2 += (((this.SelectedRange.End.Day - this.SelectedRange.Start.Day) + 1) / (float) System.DateTime.DaysInMonth(this.SelectedRange.End.Year, this.SelectedRange.End.Month)) * (float) this.yh;
+					num2 += (((this.SelectedRange.End.Day - this.SelectedRange.Start.Day) + 1) / (float) System.DateTime.DaysInMonth(this.SelectedRange.End.Year, this.SelectedRange.End.Month)) * (float) this.intervalWidth;
 				}
 			}
 			else
 			{
-				num2 = this.af() / this.acl * this.yh;
+				num2 = this.af() / this.secondsPerPixel * this.intervalWidth;
 			}
 			return new RectangleF((float) num, (float) r.Y, (float) num2, (float) r.Height);
 		}
@@ -689,7 +689,7 @@ namespace Janus.Windows.TimeLine
 			f.FormatFlags |= StringFormatFlags.FitBlackBox;
 			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			bool flag = this.b(area);
-			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(aeh, F(), D(), E());
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, F(), D(), E());
 			formatStyle = formatStyle.aqz(timescale.FormatStyle);
 			Brush ab = null;
 			if (flag)
@@ -703,7 +703,7 @@ namespace Janus.Windows.TimeLine
 				}
 				// The theme painter is built once from the embedded tier bitmaps with magenta as
 				// the transparent colour, then reused by later calls.
-				if (this.acp == null)
+				if (this.dragHelper == null)
 				{
 					Bitmap image = new Bitmap(typeof(TimeLine), "upTier.bmp");
 					Bitmap bitmap2 = new Bitmap(typeof(TimeLine), "lowTier.bmp");
@@ -715,15 +715,15 @@ namespace Janus.Windows.TimeLine
 					{
 						bitmap2.MakeTransparent(Color.Magenta);
 					}
-					this.acp = new HeaderPainter(image, bitmap2, SystemColors.ControlText);
+					this.dragHelper = new HeaderPainter(image, bitmap2, SystemColors.ControlText);
 				}
 				if (this.a(area) == VisualStyle.Office2003)
 				{
-					ab = new LinearGradientBrush(clipRectangle, this.acp.m, this.acp.n, 90f);
+					ab = new LinearGradientBrush(clipRectangle, this.dragHelper.m, this.dragHelper.n, 90f);
 				}
 				else
 				{
-					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.acp.kz, this.acp.kx, 0.75f), Utilities.BlendColors(acp.kx, acp.ky, .95f), 90f);
+					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.dragHelper.kz, this.dragHelper.kx, 0.75f), Utilities.BlendColors(dragHelper.kx, dragHelper.ky, .95f), 90f);
 				}
 				graphics.FillRectangle(ab, rectangle);
 				ab.Dispose();
@@ -743,21 +743,21 @@ namespace Janus.Windows.TimeLine
 			}
 			// A selection start of DateTime.MinValue means nothing is selected, so no highlight is
 			// drawn.
-			if (this.adp.Start != DateTime.MinValue)
+			if (this.selectedRange.Start != DateTime.MinValue)
 			{
 				if (timescale.b())
 				{
 					TimeLineFormatStyle formatStyle2 = null;
-					if (!base.ContainsFocus && this.adx != HideSelection.Highlight)
+					if (!base.ContainsFocus && this.hideSelection != HideSelection.Highlight)
 					{
-						if (this.adx == HideSelection.HighlightInactive)
+						if (this.hideSelection == HideSelection.HighlightInactive)
 						{
-							formatStyle2 = formatStyle.aqz(this.ady);
+							formatStyle2 = formatStyle.aqz(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.aqz(this.adw);
+						formatStyle2 = formatStyle.aqz(this.selectedFormatStyle);
 					}
 					RectangleF a = this.a(clipRectangle);
 					if (formatStyle2 != null)
@@ -778,12 +778,12 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			this.a(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.yh);
+			this.a(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
 			Pen pen = null;
 			if (flag)
 			{
 				VisualStyle style = this.a(area);
-				pen = this.acp.a(style);
+				pen = this.dragHelper.a(style);
 			}
 			else
 			{
@@ -808,7 +808,7 @@ namespace Janus.Windows.TimeLine
 			}
 			Brush br = null;
 			bool flag = this.b(ThemedArea.LowerTierScale);
-			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(aeg, F(), D(), E());
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, F(), D(), E());
 			formatStyle = formatStyle.aqz(this.BottomTier.FormatStyle);
 			TimeLineFormatStyle formatStyle2 = null;
 			VisualStyle style = this.a(ThemedArea.LowerTierScale);
@@ -820,7 +820,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					br = new LinearGradientBrush(rectangle, Utilities.BlendColors(SystemColors.Window, acp.kx, .1f), SystemColors.Window, 90f);
+					br = new LinearGradientBrush(rectangle, Utilities.BlendColors(SystemColors.Window, dragHelper.kx, .1f), SystemColors.Window, 90f);
 				}
 			}
 			else
@@ -835,20 +835,20 @@ namespace Janus.Windows.TimeLine
 			{
 				this.a(graphics, rectangle, formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, clipRectangle);
 			}
-			if (this.adp.Start != DateTime.MinValue)
+			if (this.selectedRange.Start != DateTime.MinValue)
 			{
 				if (drawNewTimes)
 				{
-					if (!base.ContainsFocus && this.adx != (HideSelection.Highlight))
+					if (!base.ContainsFocus && this.hideSelection != (HideSelection.Highlight))
 					{
-						if (this.adx == (HideSelection.HighlightInactive))
+						if (this.hideSelection == (HideSelection.HighlightInactive))
 						{
-							formatStyle2 = formatStyle.aqz(this.ady);
+							formatStyle2 = formatStyle.aqz(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.aqz(this.adw);
+						formatStyle2 = formatStyle.aqz(this.selectedFormatStyle);
 					}
 					RectangleF a = this.a(rectangle);
 					if (formatStyle2 != null)
@@ -890,11 +890,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afh;
+				return this.intervalSize;
 			}
 			set
 			{
-				if (this.afh != value)
+				if (this.intervalSize != value)
 				{
 					// Accepts 25 to 1000 inclusive; an out-of-range value throws and leaves the
 					// old size in place. Setting the same value returns early, before any layout
@@ -903,7 +903,7 @@ namespace Janus.Windows.TimeLine
 					{
 						throw new ArgumentOutOfRangeException("IntervalSize can only be a value between 25 and 1000.");
 					}
-					this.afh = value;
+					this.intervalSize = value;
 					this.a((Graphics)null);
 					this.K();
 					this.Q();
@@ -923,7 +923,7 @@ namespace Janus.Windows.TimeLine
 			{
 			case TimeLineInterval.Second:
 			{
-				if (this.acu == TimeFormat.TwelveHours)
+				if (this.timeFormat == TimeFormat.TwelveHours)
 				{
 					return "hh:mm:ss tt";
 				}
@@ -931,7 +931,7 @@ namespace Janus.Windows.TimeLine
 			}
 			case TimeLineInterval.Minute:
 			{
-				if (this.acu == TimeFormat.TwelveHours)
+				if (this.timeFormat == TimeFormat.TwelveHours)
 				{
 					return "hh:mm tt";
 				}
@@ -939,7 +939,7 @@ namespace Janus.Windows.TimeLine
 			}
 			case TimeLineInterval.Hour:
 			{
-				if (this.acu == TimeFormat.TwelveHours)
+				if (this.timeFormat == TimeFormat.TwelveHours)
 				{
 					return "h tt";
 				}
@@ -987,7 +987,7 @@ namespace Janus.Windows.TimeLine
 				}
 			case TimeLineInterval.Hour:
 				{
-					if (this.acu == TimeFormat.TwelveHours)
+					if (this.timeFormat == TimeFormat.TwelveHours)
 					{
 						return "h tt";
 					}
@@ -1031,7 +1031,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle style = this.a(ThemedArea.LowerTierScale);
 			if (drawNewTimes)
 			{
-				pen = this.acp.a(style);
+				pen = this.dragHelper.a(style);
 			}
 			else
 			{
@@ -1067,11 +1067,11 @@ namespace Janus.Windows.TimeLine
 						text2 = text2.Replace("d", text4);
 					}
 				}
-				if (this.aff && (this.BottomTier.Interval == TimeLineInterval.Week))
+				if (this.showWeekNumbers && (this.BottomTier.Interval == TimeLineInterval.Week))
 				{
 					System.DayOfWeek dayOfWeek = Utilities.ConvertToSystemDayOfWeek(this.FirstDayOfWeek);
 					int weekOfYear = info1.Calendar.GetWeekOfYear(time, this.WeekRule, dayOfWeek);
-					text2 = this.afg + ' ' + weekOfYear + " - " + text2;
+					text2 = this.weekText + ' ' + weekOfYear + " - " + text2;
 				}
 				if (brush1 != null)
 				{
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    time = time.AddSeconds(this.acl);
+                    time = time.AddSeconds(this.secondsPerPixel);
                 }
 				// intervalSeconds is added to the x position, so it is the pixel step between
 				// ticks, as is colWidth at 940 for the first x.

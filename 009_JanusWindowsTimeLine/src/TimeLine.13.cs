@@ -58,11 +58,11 @@ namespace Janus.Windows.TimeLine
 
 			// added the offset for the first item
 			int x = startX + clipRectangle.Left;
-			int days = acl;
+			int days = secondsPerPixel;
 			while (x < clipRectangle.Right)
 			{
 				// Years and months vary in length, so they advance by calendar arithmetic; every
-				// other interval advances by the fixed number of seconds held in acl.
+				// other interval advances by the fixed number of seconds held in secondsPerPixel.
 				if (BottomTier.Interval == TimeLineInterval.Year)
 				{
 					dateTime2 = dateTime1.AddYears(BottomTier.Count);
@@ -126,7 +126,7 @@ namespace Janus.Windows.TimeLine
 			// Nothing is painted when the decorator bounds and the clip rectangle do not overlap.
 			Rectangle tmp = Rectangle.Intersect(decoratorBounds, clipRectangle);
 			if (tmp.Width == 0 || tmp.Height == 0) return;
-			TimeLineFormatStyle style = new TimeLineFormatStyle(aea);
+			TimeLineFormatStyle style = new TimeLineFormatStyle(timeLineFormatStyle);
 			// An empty style colour falls back to the control's BackColor, so the area is always
 			// filled with some colour.
 			if (style.BackColor.IsEmpty)
@@ -146,7 +146,7 @@ namespace Janus.Windows.TimeLine
 			// shading, watermark. Each layer paints over the one before it.
 			if (BackgroundImage != null)
 			{
-				DrawBackgroundImage(g, clipRectangle, BackgroundImage, ads, decoratorBounds);
+				DrawBackgroundImage(g, clipRectangle, BackgroundImage, backgroundImageDrawMode, decoratorBounds);
 			}
 
 			// Shading is only drawn for intervals shorter than a week.
@@ -157,7 +157,7 @@ namespace Janus.Windows.TimeLine
 
 			if (WatermarkImage != null)
 			{
-				afi.a(g, clipRectangle);
+				watermarkImage.a(g, clipRectangle);
 			}
 		}
 
@@ -165,8 +165,8 @@ namespace Janus.Windows.TimeLine
 		{
 			Rectangle tmp = Rectangle.Intersect(backgroundRect, clipRectangle);
 			if (tmp.Width == 0 || tmp.Height == 0) return;
-			// Empty means the control's own draw mode (ads) is used instead.
-			if (drawMode == BackgroundImageDrawMode.Empty) drawMode = ads;
+			// Empty means the control's own draw mode (backgroundImageDrawMode) is used instead.
+			if (drawMode == BackgroundImageDrawMode.Empty) drawMode = backgroundImageDrawMode;
 			if (bgImage != null)
 			{
 				switch (drawMode)
@@ -250,12 +250,12 @@ namespace Janus.Windows.TimeLine
 			get
 			{
 				// The watermark object is created on first access.
-				if (afi == null)
+				if (watermarkImage == null)
 				{
-					afi = new TimeLineWatermarkImage(this);
+					watermarkImage = new TimeLineWatermarkImage(this);
 				}
 
-				return afi;
+				return watermarkImage;
 			}
 		}
 
@@ -266,11 +266,11 @@ namespace Janus.Windows.TimeLine
 		{
 			// Reads the field directly, so that checking serialization does not create the
 			// watermark object.
-			if (this.afi == null)
+			if (this.watermarkImage == null)
 			{
 				return false;
 			}
-			return this.afi.ShouldSerialize();
+			return this.watermarkImage.ShouldSerialize();
 		}
 
 		public void ResetWatermarkImage()
@@ -299,19 +299,19 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.afj;
+				return this.focusZone;
 			}
 			set
 			{
 				// The old zone's state is cleared before the new zone is marked, so at most one
 				// tier is flagged as focused.
-				if (this.afj != value)
+				if (this.focusZone != value)
 				{
-					switch (this.afj)
+					switch (this.focusZone)
 					{
 						case FocusZone.Items:
-							adn = null;
-							adm = null;
+							focusedItem = null;
+							focusedRow = null;
 							break;
 						case FocusZone.BottomTierScale:
 							BottomTier.a(false);
@@ -324,9 +324,9 @@ namespace Janus.Windows.TimeLine
 							break;
 					}
 
-					this.afj = value;
+					this.focusZone = value;
 
-					switch (this.afj)
+					switch (this.focusZone)
 					{
 						case FocusZone.BottomTierScale:
 							BottomTier.a(true);
@@ -355,11 +355,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return afk;
+				return acceptsTab;
 			}
 			set
 			{
-				afk = value;
+				acceptsTab = value;
 			}
 		}
 
@@ -367,9 +367,9 @@ namespace Janus.Windows.TimeLine
 		{
 			if (Groups.Count > 0)
 			{
-				// Example: adjustTo 0, ael 20 and yz.Count 3 give 0 + 40 + 1 = 41, plus
+				// Example: adjustTo 0, groupIndent 20 and groups.Count 3 give 0 + 40 + 1 = 41, plus
 				// RowHeaderWidth when the last group is shown as a row header.
-				int actualWidth = adjustTo + ael * (yz.Count - 1) + 1;
+				int actualWidth = adjustTo + groupIndent * (groups.Count - 1) + 1;
 				if (ShowLastGroupAsRowHeader == true)
 				{
 					actualWidth += RowHeaderWidth;
@@ -383,16 +383,16 @@ namespace Janus.Windows.TimeLine
 
 		private void OnPartialRefreshTimerTick(object sender, EventArgs e)
 		{
-			if (adj != null)
+			if (editingItem != null)
 			{
 				ClearMouseDownTimer();
 				if (AllowEdit)
 				{
-					if (CanEditItem(adj))
+					if (CanEditItem(editingItem))
 					{
-						adk = new JNSM(this, adj, yb);
-						this.Controls.Add(adk);
-						Rectangle textBounds = Utilities.ToRectangle(adj.akf);
+						itemEditor = new InPlaceCellEditControl(this, editingItem, useDefaultMenu);
+						this.Controls.Add(itemEditor);
+						Rectangle textBounds = Utilities.ToRectangle(editingItem.akf);
 						int viewLeft = GetItemsAreaLeft(ClientRectangle.Left);
 						// The editor is clipped to the visible items area. Example: viewLeft 41, X
 						// 30 and Width 100 become X 41 and Width 89; it or iu is cleared on the
@@ -400,7 +400,7 @@ namespace Janus.Windows.TimeLine
 						if (textBounds.X < viewLeft)
 						{
 							int overlapX = viewLeft - textBounds.X;
-							adk.it = false;
+							itemEditor.showLeftBorder = false;
 							textBounds.Width -= overlapX;
 							textBounds.X = viewLeft;
 						}
@@ -408,11 +408,11 @@ namespace Janus.Windows.TimeLine
 						if (textBounds.Right > ClientRectangle.Right)
 						{
 							int overlapX = textBounds.Right - ClientRectangle.Right;
-							adk.iu = false;
+							itemEditor.showRightBorder = false;
 							textBounds.Width -= overlapX;
 						}
 
-						adk.Bounds = textBounds;
+						itemEditor.Bounds = textBounds;
 					}
 					else
 					{
@@ -421,13 +421,13 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			else if (adi != null)
+			else if (blinkItem != null)
 			{
-				// Toggles adi's state on each tick; the timer stops once the counter exceeds 4.
-				adi.a(!adi.a());
-				Invalidate(Utilities.ToRectangle(adi.akf));
-				afl++;
-				if (afl > 4)
+				// Toggles blinkItem's state on each tick; the timer stops once the counter exceeds 4.
+				blinkItem.a(!blinkItem.a());
+				Invalidate(Utilities.ToRectangle(blinkItem.akf));
+				blinkCount++;
+				if (blinkCount > 4)
 				{
 					ClearMouseDownTimer();
 				}
@@ -436,12 +436,12 @@ namespace Janus.Windows.TimeLine
 
 		private void ClearMouseDownTimer()
 		{
-			if (xw != null && xw.Enabled)
+			if (timer != null && timer.Enabled)
 			{
-				xw.Stop();
+				timer.Stop();
 				// Resets the interval to the system double-click time, so the next start waits as
 				// long as a double-click.
-				xw.Interval = SystemInformation.DoubleClickTime;
+				timer.Interval = SystemInformation.DoubleClickTime;
 			}
 
 			o((TimeLineItem)null);

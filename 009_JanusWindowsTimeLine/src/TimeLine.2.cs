@@ -20,15 +20,15 @@ namespace Janus.Windows.TimeLine
 	{
 		private void DropDownCalendar_CloseUp(bool cancel)
 		{
-			yf = false;
+			calendarDropped = false;
 			if (!cancel)
 			{
 				// Keeps the time of day of the current first date and takes only the year, month
 				// and day from the calendar selection.
-				int hr = yg.Hour;
-				int mn = yg.Minute;
-				int sd = yg.Second;
-				FirstDate = new DateTime(xy.SelectedDate.Year, xy.SelectedDate.Month, xy.SelectedDate.Day, hr,mn,sd);
+				int hr = firstDate.Hour;
+				int mn = firstDate.Minute;
+				int sd = firstDate.Second;
+				FirstDate = new DateTime(dropDownCalendar.SelectedDate.Year, dropDownCalendar.SelectedDate.Month, dropDownCalendar.SelectedDate.Day, hr,mn,sd);
 			}
 			// Raised whether or not the selection was cancelled; a cancel leaves FirstDate
 			// unchanged.
@@ -37,12 +37,12 @@ namespace Janus.Windows.TimeLine
 
 		protected override void Dispose(bool disposing)
 		{
-			// acs and acr are released on both the Dispose and the finalizer path; the component
-			// container xx only when disposing is true.
-			if (acs != null)
+			// toolTip and acr are released on both the Dispose and the finalizer path; the component
+			// container components only when disposing is true.
+			if (toolTip != null)
 			{
-				acs.Dispose();
-				acs = null;
+				toolTip.Dispose();
+				toolTip = null;
 			}
             if (acr != null)
             {
@@ -51,9 +51,9 @@ namespace Janus.Windows.TimeLine
             }
 			if(disposing)
 			{
-				if (xx != null)
+				if (components != null)
 				{
-					xx.Dispose();
+					components.Dispose();
 				}
 			}
 			base.Dispose(disposing);
@@ -66,29 +66,29 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				// Parsed as (acf && Created) || ack. Pending timescale, min/max date, layout and
+				// Parsed as (itemsLayoutPending && Created) || measuresPending. Pending timescale, min/max date, layout and
 				// time line recalculations are flushed first, so the date read at the right edge
 				// reflects current settings.
-				if(acf && Created || ack)
+				if(itemsLayoutPending && Created || measuresPending)
 				{
 					 Graphics g=CreateGraphics();
-					if (ack)
+					if (measuresPending)
 					{
-						if(!aci)
+						if(!timescaleValidationOn)
 							ResumeTimescaleValidation();
 						RecalculateTimeLineMeasures(g);
 					}
-					if (ach)
+					if (minMaxDatesPending)
 					{
 						UpdateMinMaxDates();
 						// Cleared here so the min/max update runs only once per pending change.
-						ach = false;
+						minMaxDatesPending = false;
 					}
-					if (acg)
+					if (layoutsPending)
 					{
 						UpdateLayouts();
 					}
-					if (acf)
+					if (itemsLayoutPending)
 					{
 						UpdateTimeLineLayout(g);
 					}
@@ -101,10 +101,10 @@ namespace Janus.Windows.TimeLine
 		}
 		private void OnLastDateChanged(DateTime value)
 		{
-			// The changed event fires only when the value differs from the cached one in ace.
-			if (ace != value)
+			// The changed event fires only when the value differs from the cached one in lastDate.
+			if (lastDate != value)
 			{
-				ace = value;
+				lastDate = value;
 				OnLastDateChanged(EventArgs.Empty);
 			}
 		}
@@ -114,18 +114,18 @@ namespace Janus.Windows.TimeLine
 		[Category("Dates"), Description("Represents the first visible date in the control")]
 		public DateTime FirstDate
 		{
-			get { return yg; }
+			get { return firstDate; }
 			set
 			{
-				// Clamps the value into the range abt..abu before anything else, so an
+				// Clamps the value into the range minDate..abu before anything else, so an
 				// out-of-range assignment is moved to the nearest bound rather than rejected.
-				if (value < abt)
+				if (value < minDate)
 				{
-					value = abt;
+					value = minDate;
 				}
-				if (value > abu)
+				if (value > maxDate)
 				{
-					value = abu;
+					value = maxDate;
 				}
                 if (value.Millisecond != 0)
                 {
@@ -133,11 +133,11 @@ namespace Janus.Windows.TimeLine
                     // whole-second time line keeps whole-second positions.
                     value = new DateTime(value.Year, value.Month, value.Day, value.Hour, value.Minute, value.Second);
                 }
-				if (yg != value)
+				if (firstDate != value)
 				{
                      
 					// With a Year, Month or Week bottom tier the first date is cut to midnight.
-					// This happens after the range clamp and after the equality test against yg.
+					// This happens after the range clamp and after the equality test against firstDate.
 					if ( BottomTier.Interval == TimeLineInterval.Year
 						|| BottomTier.Interval == TimeLineInterval.Month
 						|| BottomTier.Interval == TimeLineInterval.Week
@@ -146,7 +146,7 @@ namespace Janus.Windows.TimeLine
 						value = value.Date;
 					}
 					
-					yg = value;
+					firstDate = value;
 					OnFirstDateChanged(EventArgs.Empty);
 					// Reset runs only when the stored value actually changed, after
 					// FirstDateChanged has been raised.
@@ -156,7 +156,7 @@ namespace Janus.Windows.TimeLine
 		}
 		private void InitForm()
 		{
-			xx = new System.ComponentModel.Container();
+			components = new System.ComponentModel.Container();
 			ResourceManager resources = new ResourceManager(typeof(TimeLine));
 
 			Size = new System.Drawing.Size(200, 200);
@@ -168,57 +168,57 @@ namespace Janus.Windows.TimeLine
 		[Browsable(false)]
 		public int IntervalWidth
 		{
-			get { return yh; }
+			get { return intervalWidth; }
 		}
 		private void InitBaseProps()
 		{
-			xw = new Timer();
+			timer = new Timer();
 			// Tool tip ticks use the system double-click time, so a click can be told apart from a
 			// hover before a tip is shown.
-			xw.Interval = SystemInformation.DoubleClickTime;
-			xw.Tick += new EventHandler(this.HandleToolTipOnTick);
-			abd = new TimeLineItemCollection(this, true);
-			abe = new TimeLineItemCollection(this, false);
-			abf = new TimeLineSelectedItemCollection(this);
-			aeq = new TimeLineFormatConditionCollection(this);
-			aau = new TimeLineStoredFilterCollection(this);
-			yq = new TimeLineLayoutCollection(this);
+			timer.Interval = SystemInformation.DoubleClickTime;
+			timer.Tick += new EventHandler(this.HandleToolTipOnTick);
+			items = new TimeLineItemCollection(this, true);
+			layoutItems = new TimeLineItemCollection(this, false);
+			selectedItems = new TimeLineSelectedItemCollection(this);
+			formatConditions = new TimeLineFormatConditionCollection(this);
+			storedFilters = new TimeLineStoredFilterCollection(this);
+			layouts = new TimeLineLayoutCollection(this);
 			// Default tiers: month on top at 16 points, then week, then day at the bottom with a
 			// stripline.
-			aec = new Timescale(this, new Font("Verdana", (float)16), TimeLineInterval.Month);
-			aed = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Week);
-			aee  = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Day);
-			aee.EnableStripline(true);
-			yz = new TimeLineGroupCollection(this);
-			acv = new WorkingHoursSchema(this);
-            abi = new TimeLineFieldCollection(this);
-                       aat = new TimeLineGroupHeaderTotalCollection(this);
+			topTier = new Timescale(this, new Font("Verdana", (float)16), TimeLineInterval.Month);
+			middleTier = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Week);
+			bottomTier  = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Day);
+			bottomTier.EnableStripline(true);
+			groups = new TimeLineGroupCollection(this);
+			workingHoursSchema = new WorkingHoursSchema(this);
+            fields = new TimeLineFieldCollection(this);
+                       groupHeaderTotals = new TimeLineGroupHeaderTotalCollection(this);
 			CalculateInitialTimeLineMeasures(null);
-			yg = DateTime.Today;
+			firstDate = DateTime.Today;
 
 			// Row height is the font height plus 13 pixels, for example 26 for a 13-pixel font.
-			abp = (int)Font.GetHeight() + 13;
+			defaultRowHeight = (int)Font.GetHeight() + 13;
 			CleanDataSource(true);
-			this.aek = new TimeLineFormatStyle(this, PredefinedStyle.GroupRow);
-			aek.Key = "GroupRowStyle";
-			this.aej = new TimeLineFormatStyle(this, PredefinedStyle.RowHeader);
-			aej.Key = "RowHeaderStyle";
-			this.adz = new TimeLineFormatStyle(this, PredefinedStyle.Item);
-			adz.Key = "ItemStyle";
-			this.aei = new TimeLineFormatStyle(this, PredefinedStyle.ItemBar);
-			aei.Key = "ItemBarStyle";
-			this.adw = new TimeLineFormatStyle(this, PredefinedStyle.Selected);
-			adw.Key = "SelectedStyle";
-			this.ady = new TimeLineFormatStyle(this, PredefinedStyle.SelectedInactive);
-			ady.Key = "SelectedInactiveStyle";
-			this.aeg = new TimeLineFormatStyle(this, PredefinedStyle.LowerScale);
-			aeg.Key = "LowerScaleStyle";
-			this.aeh = new TimeLineFormatStyle(this, PredefinedStyle.UpperScale);
-			aeh.Key = "UpperScaleStyle";
-			this.aea = new TimeLineFormatStyle(this, PredefinedStyle.None);
-			aea.Key = "TimeScaleDividerStyle";
-			this.aeb = new TimeLineFormatStyle(this, PredefinedStyle.None);
-			aeb.Key = "ItemDividerStyle";
+			this.groupRowFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.GroupRow);
+			groupRowFormatStyle.Key = "GroupRowStyle";
+			this.rowHeadersFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.RowHeader);
+			rowHeadersFormatStyle.Key = "RowHeaderStyle";
+			this.itemFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.Item);
+			itemFormatStyle.Key = "ItemStyle";
+			this.itemsBarFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.ItemBar);
+			itemsBarFormatStyle.Key = "ItemBarStyle";
+			this.selectedFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.Selected);
+			selectedFormatStyle.Key = "SelectedStyle";
+			this.selectedInactiveFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.SelectedInactive);
+			selectedInactiveFormatStyle.Key = "SelectedInactiveStyle";
+			this.lowerScaleTierFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.LowerScale);
+			lowerScaleTierFormatStyle.Key = "LowerScaleStyle";
+			this.upperScaleTiersFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.UpperScale);
+			upperScaleTiersFormatStyle.Key = "UpperScaleStyle";
+			this.timeLineFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.None);
+			timeLineFormatStyle.Key = "TimeScaleDividerStyle";
+			this.workingTimeFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.None);
+			workingTimeFormatStyle.Key = "ItemDividerStyle";
 			
 		}
 		/// <summary>
@@ -228,12 +228,12 @@ namespace Janus.Windows.TimeLine
 		[Category("Behavior"), Description("Indicates whether edits are allowed")]
 		public bool AllowEdit
 		{
-			get { return yi; }
+			get { return allowEdit; }
 			set
 			{
-				if (yi != value)
+				if (allowEdit != value)
 				{
-					yi = value;
+					allowEdit = value;
 					EnableEditNotAllowed();
 				}
 			}
@@ -241,8 +241,8 @@ namespace Janus.Windows.TimeLine
 
 		public bool ForceDropOnIntervals
 		{
-			get { return yj; }
-			set{yj = value;}
+			get { return forceDropOnIntervals; }
+			set{forceDropOnIntervals = value;}
 		}
 		/// <summary>
 		/// Indicates which options the user has when dragging items.
@@ -251,8 +251,8 @@ namespace Janus.Windows.TimeLine
 		public AllowItemDrag AllowItemDrag
 		{
 			
-			get { return yk; }
-			set { yk = value; }
+			get { return allowItemDrag; }
+			set { allowItemDrag = value; }
 		}
 		/// <summary>
 		/// Indicates whether the DropDrowCalendar should be displayed when the user press the timescale.
@@ -260,8 +260,8 @@ namespace Janus.Windows.TimeLine
 		[Category("Timescale"), Description("Indicates whether the DropDrowCalendar should be displayed when the user press the timescale."), DefaultValue(true)]
 		public bool DropDownNavigator
 		{
-			get { return yl; }
-			set { yl = value; }
+			get { return dropDownNavigator; }
+			set { dropDownNavigator = value; }
 		}
 
 		/// <summary>
@@ -270,15 +270,15 @@ namespace Janus.Windows.TimeLine
 		[Category("Data"), Description("Represent the data source that the TimeLine is displaying data for"), RefreshProperties(RefreshProperties.Repaint) , DefaultValue((string)null) , TypeConverter("System.Windows.Forms.Design.DataSourceConverter, System.Design")]
 		public object DataSource
 		{
-			get { return ym; }
+			get { return dataSource; }
 			set
 			{
 
 			    // The old data is cleaned before connecting the new source. Assigning null also
 			    // clears DataMember.
 			    this.CleanDataSource(value == null);
-				this.SetDataConnection(value, yx, false );
-				ym = value;
+				this.SetDataConnection(value, dataMember, false );
+				dataSource = value;
 
 				if (value == null)
 					DataMember = "";
@@ -292,7 +292,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Unlike the DataSource setter, this passes true to force the same source and member
 			// to be read again.
-			this.SetDataConnection(ym, yx, true);
+			this.SetDataConnection(dataSource, dataMember, true);
 		}
 		/// <summary>
 		/// Enables the data binding.
@@ -308,8 +308,8 @@ namespace Janus.Windows.TimeLine
 		#region IJanusXML Members
 		internal void LoadLayoutProperties(JanusLayoutReader reader, PersistenceMode options)
 		{
-			// yn stays true for the whole load and is cleared only at the end.
-			yn = true;
+			// dataBinding stays true for the whole load and is cleared only at the end.
+			dataBinding = true;
 			PersistenceMode mode = options;
 			bool flag1 = true;
 			bool flag2 = true;
@@ -345,60 +345,60 @@ namespace Janus.Windows.TimeLine
 				// The collection is replaced even when the reader has no entry for it, so a
 				// section missing from the layout ends up empty rather than keeping its old
 				// contents. The save methods rely on this by skipping empty collections.
-				abi = new TimeLineFieldCollection(this);
+				fields = new TimeLineFieldCollection(this);
 				if (value != null)
-					value.DeserializeObject(abi);
+					value.DeserializeObject(fields);
 			}
 
 			if (flag10)
 			{
 				PropertyValue value = reader["Groups"];
-				yz = new TimeLineGroupCollection(this);
+				groups = new TimeLineGroupCollection(this);
 				if (value != null)
-					value.DeserializeObject(yz);
+					value.DeserializeObject(groups);
 			}
 			
 			if (flag11)
 			{
 				PropertyValue value = reader["WorkingHoursSchema"];
-				acv = new WorkingHoursSchema(this);
+				workingHoursSchema = new WorkingHoursSchema(this);
 				if (value != null)
-					value.DeserializeObject(acv);
+					value.DeserializeObject(workingHoursSchema);
 			}
 			if (flag7)
 			{
 				PropertyValue value = reader["GroupHeaderTotals"];
-				aat = new TimeLineGroupHeaderTotalCollection(this);
+				groupHeaderTotals = new TimeLineGroupHeaderTotalCollection(this);
 				if (value != null)
-					value.DeserializeObject(aat);
+					value.DeserializeObject(groupHeaderTotals);
 			}
 			if (flag5)
 			{
 				PropertyValue value = reader["StoredFilters"];
-				aau = new TimeLineStoredFilterCollection(this);
+				storedFilters = new TimeLineStoredFilterCollection(this);
 				if (value != null)
-					reader.DeserializeObject("StoredFilters", aau);
+					reader.DeserializeObject("StoredFilters", storedFilters);
 			}
 			if (flag6)
 			{
 				PropertyValue value = reader["FilterCondition"];
 				if (value != null)
 				{
-					aav = new TimeLineFilterCondition();
-			        aav.FilterCondition.Owner = this;
-				    value.DeserializeObject(((TimeLineFilterCondition)aav));
+					filterCondition = new TimeLineFilterCondition();
+			        filterCondition.FilterCondition.Owner = this;
+				    value.DeserializeObject(((TimeLineFilterCondition)filterCondition));
 					ResetTimeLineFilter();
 				}
 				else
 				{
 					// When no explicit filter condition was saved, the first stored filter that
-					// reports itself as current becomes the active filter, and aav is left as it
+					// reports itself as current becomes the active filter, and filterCondition is left as it
 					// was if none does.
-					foreach (TimeLineStoredFilter storedFilter in aau)
+					foreach (TimeLineStoredFilter storedFilter in storedFilters)
 					{
 						if (storedFilter.IsCurrentFilter())
 						{
-							aav = storedFilter;
+							filterCondition = storedFilter;
 							break;
 						}
 					}
@@ -415,70 +415,70 @@ namespace Janus.Windows.TimeLine
 			if (flag9)
 			{
 				PropertyValue value = reader["FormatConditions"];
-				aeq = new TimeLineFormatConditionCollection(this);
+				formatConditions = new TimeLineFormatConditionCollection(this);
 				if (value != null)
-					value.DeserializeObject(aeq);
+					value.DeserializeObject(formatConditions);
 			}
 
 			if (flag8)
 			{
 				PropertyValue value = reader["DropDownCalendar"];
 				if (value != null)
-					value.DeserializeObject(xy);
+					value.DeserializeObject(dropDownCalendar);
 			}
-			yn = false;
+			dataBinding = false;
 			
 		}
 
 		private void SaveGroups(JanusLayoutWriter writer)
 		{
-			if (yz.Count > 0)
-				writer.AddValue("Groups",yz);
+			if (groups.Count > 0)
+				writer.AddValue("Groups",groups);
 		}
 		private void SaveWorkingHoursSchema(JanusLayoutWriter writer)
 		{
 			// Written when either exceptions or working-hour ranges exist; an empty schema is left
 			// out and reloads as a fresh one.
-			if (acv.Exceptions.Count > 0 || acv.WorkingHoursRange.Count >0)
-				writer.AddValue("WorkingHoursSchema",acv);
+			if (workingHoursSchema.Exceptions.Count > 0 || workingHoursSchema.WorkingHoursRange.Count >0)
+				writer.AddValue("WorkingHoursSchema",workingHoursSchema);
 		}
 		private void SaveFields(JanusLayoutWriter writer)
 		{
-			if (abi.Count > 0)
-				writer.AddValue("Columns", abi);
+			if (fields.Count > 0)
+				writer.AddValue("Columns", fields);
 		}
 
 		private void SaveFormatConditions(JanusLayoutWriter writer)
 		{
-			if (aeq.Count > 0)
-				writer.AddValue("FormatConditions", aeq);
+			if (formatConditions.Count > 0)
+				writer.AddValue("FormatConditions", formatConditions);
 		}
 
 		private void SaveItems(JanusLayoutWriter writer)
 		{
-			if (abe.Count > 0)
-				writer.AddValue("Items", abe);
+			if (layoutItems.Count > 0)
+				writer.AddValue("Items", layoutItems);
 		}
 
 		private void SaveGroupHeaderTotals(JanusLayoutWriter writer)
 		{
-			if (aat.Count>0)
-				writer.AddValue("GroupHeaderTotals", aat);
+			if (groupHeaderTotals.Count>0)
+				writer.AddValue("GroupHeaderTotals", groupHeaderTotals);
 
 		}
 
 		private void SaveStoredFilters(JanusLayoutWriter writer)
 		{
-			if (aau.Count > 0)
-				writer.AddValue("StoredFilters", aau);
+			if (storedFilters.Count > 0)
+				writer.AddValue("StoredFilters", storedFilters);
 		}
 
 		private void SaveFilterCondition(JanusLayoutWriter writer)
 		{
 			// Only a standalone filter condition is written. A stored filter used as the current
 			// filter is restored on load through IsCurrentFilter instead.
-			if (aav != null && aav is TimeLineFilterCondition)
-				writer.AddValue("FilterCondition", aav);
+			if (filterCondition != null && filterCondition is TimeLineFilterCondition)
+				writer.AddValue("FilterCondition", filterCondition);
 
 		}
 		
@@ -511,21 +511,21 @@ namespace Janus.Windows.TimeLine
 		private void LoadInternalImageList(JanusLayoutReader reader)
 		{
 
-			if (aew != null)
-				aew = null;
+			if (internalImageList != null)
+				internalImageList = null;
 
 			// A new list is built on every load, and the current property values act as defaults
 			// for any missing entries.
-			aew = new System.Windows.Forms.ImageList();
+			internalImageList = new System.Windows.Forms.ImageList();
 
 			// ColorDepth
-			aew.ColorDepth = (System.Windows.Forms.ColorDepth)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ColorDepth", typeof(System.Windows.Forms.ColorDepth), aew.ColorDepth);
+			internalImageList.ColorDepth = (System.Windows.Forms.ColorDepth)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ColorDepth", typeof(System.Windows.Forms.ColorDepth), internalImageList.ColorDepth);
 			// ImageSize
-			aew.ImageSize = (System.Drawing.Size)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ImageSize", typeof(System.Drawing.Size), aew.ImageSize);
+			internalImageList.ImageSize = (System.Drawing.Size)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ImageSize", typeof(System.Drawing.Size), internalImageList.ImageSize);
 			// ImageStream
-			aew.ImageStream = (System.Windows.Forms.ImageListStreamer)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ImageStream", typeof(System.Windows.Forms.ImageListStreamer), aew.ImageStream);
+			internalImageList.ImageStream = (System.Windows.Forms.ImageListStreamer)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.ImageStream", typeof(System.Windows.Forms.ImageListStreamer), internalImageList.ImageStream);
 			// TransparentColor
-			aew.TransparentColor = (System.Drawing.Color)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.TransparentColor", typeof(System.Drawing.Color), aew.TransparentColor);
+			internalImageList.TransparentColor = (System.Drawing.Color)JanusLayoutReader.GetPropertyValue(reader, "InternalImageList.TransparentColor", typeof(System.Drawing.Color), internalImageList.TransparentColor);
 
 		}
 
@@ -533,12 +533,12 @@ namespace Janus.Windows.TimeLine
 		{
 			// Nothing is written for an empty list, so loading such a layout produces an empty
 			// list with default settings.
-			if (aew != null && aew.Images.Count > 0)
+			if (internalImageList != null && internalImageList.Images.Count > 0)
 			{
-				writer.AddValue("InternalImageList.ColorDepth", aew.ColorDepth);
-				writer.AddValue("InternalImageList.ImageSize", aew.ImageSize);
-				writer.AddValue("InternalImageList.ImageStream", aew.ImageStream);
-				writer.AddValue("InternalImageList.TransparentColor", aew.TransparentColor);
+				writer.AddValue("InternalImageList.ColorDepth", internalImageList.ColorDepth);
+				writer.AddValue("InternalImageList.ImageSize", internalImageList.ImageSize);
+				writer.AddValue("InternalImageList.ImageStream", internalImageList.ImageStream);
+				writer.AddValue("InternalImageList.TransparentColor", internalImageList.TransparentColor);
 			}
 		}
 		#endregion

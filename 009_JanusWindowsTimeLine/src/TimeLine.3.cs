@@ -23,45 +23,45 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void LoadBehaviorLayout(JanusLayoutReader reader)
         {
-            // yw stays false while the values below are read and is set back to true only at the
+            // layoutApplied stays false while the values below are read and is set back to true only at the
             // end. If a read throws, it is left false.
-            this.yw = false;
+            this.layoutApplied = false;
             // Each cast unboxes whatever GetPropertyValue returns, so the stored value and the
             // default must have exactly the given type. For example, 5000 and 120 must stay int
             // literals.
-            this.afk = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓌᓌᓎᓙᓝᓜᒽᓊᓋ"), typeof(bool), true);
-            this.yi =
+            this.acceptsTab = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓌᓌᓎᓙᓝᓜᒽᓊᓋ"), typeof(bool), true);
+            this.allowEdit =
                 (bool)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓕᓕᓘᓠᒮᓍᓒᓝ"), typeof(bool),
                     true);
-            this.yk = (AllowItemDrag) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓕᓕᓘᓠᒲᓝᓎᓖᒭᓛᓊᓐ"),
+            this.allowItemDrag = (AllowItemDrag) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓕᓕᓘᓠᒲᓝᓎᓖᒭᓛᓊᓐ"),
                 typeof(AllowItemDrag), Janus.Windows.TimeLine.AllowItemDrag.All);
 
-            this.yl = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒷᓊᓟᓒᓐᓊᓝᓘᓛ"),
+            this.dropDownNavigator = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒷᓊᓟᓒᓐᓊᓝᓘᓛ"),
                 typeof(bool), true);
-            this.afa = (DayOfWeek) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓛᓜᓝᒭᓊᓢᒸᓏᓀᓎᓎᓔ"), typeof(DayOfWeek),
+            this.firstDayOfWeek = (DayOfWeek) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓛᓜᓝᒭᓊᓢᒸᓏᓀᓎᓎᓔ"), typeof(DayOfWeek),
                 DayOfWeek.Sunday);
-            this.adx = (HideSelection) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒱᓒᓍᓎᒼᓎᓕᓎᓌᓝᓒᓘᓗ"),
+            this.hideSelection = (HideSelection) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒱᓒᓍᓎᒼᓎᓕᓎᓌᓝᓒᓘᓗ"),
                 typeof(HideSelection), Janus.Windows.TimeLine.HideSelection.HighlightInactive);
-            this.aev =
+            this.imageSource =
                 (ImageSource)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓖᓊᓐᓎᒼᓘᓞᓛᓌᓎ"), typeof(ImageSource),
                     Janus.Windows.TimeLine.ImageSource.ExternalImageList);
-            this.aal = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᓜᒹᓛᓎᓏᓒᓡ"), typeof(string),
+            this.itemToolTipMember = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᓜᒹᓛᓎᓏᓒᓡ"), typeof(string),
                 string.Empty);
-            this.aam = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᓜᒼᓞᓏᓏᓒᓡ"), typeof(string),
+            this.itemToolTipFormat = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᓜᒼᓞᓏᓏᓒᓡ"), typeof(string),
                 string.Empty);
             // The default is one month after DateTime.MinValue. Whether it gets written on save is
             // decided by ShouldSerializeMinDate, not by comparing against this default.
-            this.abt =
+            this.minDate =
                 (DateTime)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒶᓒᓗᒭᓊᓝᓎ"), typeof(DateTime),
                     DateTime.MinValue.AddMonths(1));
             // The default is one year before DateTime.MaxValue. It is saved only when
             // ShouldSerializeMaxDate returns true.
-            this.abu = (DateTime) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒶᓊᓡᒭᓊᓝᓎ"), typeof(DateTime),
+            this.maxDate = (DateTime) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒶᓊᓡᒭᓊᓝᓎ"), typeof(DateTime),
                 DateTime.MaxValue.AddYears(-1));
-            this.yj = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓘᓛᓌᓎᒭᓛᓘᓙᒸᓗᒲᓗᓝᓎᓛᓟᓊᓕᓜ"),
+            this.forceDropOnIntervals = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓘᓛᓌᓎᒭᓛᓘᓙᒸᓗᒲᓗᓝᓎᓛᓟᓊᓕᓜ"),
                 typeof(bool), true);
             // Assigned through the property rather than the field, so the property setter runs
             // during loading. The same applies to VerticalScrollBar and TimescaleTiers.
@@ -74,19 +74,19 @@ namespace Janus.Windows.TimeLine
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒿᓎᓛᓝᓒᓌᓊᓕᒼᓌᓛᓘᓕᓕᒫᓊᓛ"),
                     typeof(Janus.Windows.TimeLine.VerticalScrollBar),
                     Janus.Windows.TimeLine.VerticalScrollBar.Automatic);
-            this.aez =
+            this.calendarWeekRule =
                 (CalendarWeekRule)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓎᓎᓔᒻᓞᓕᓎ"), typeof(CalendarWeekRule),
                     CalendarWeekRule.FirstDay);
             // The default text comes from the same b.a argument that SaveBehaviorLayout compares
             // against, so both sides must change together.
-            this.afe = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓂᓎᓊᓛᒽᓎᓡᓝ"), typeof(string),
+            this.yearText = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓂᓎᓊᓛᒽᓎᓡᓝ"), typeof(string),
                 global::b.a("ᓂᓎᓊᓛ"));
-            this.afg = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓎᓎᓔᒽᓎᓡᓝ"), typeof(string),
+            this.weekText = (string) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓎᓎᓔᒽᓎᓡᓝ"), typeof(string),
                 global::b.a("ᓀᓎᓎᓔ"));
-            this.aff = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒼᓑᓘᓠᓀᓎᓎᓔᒷᓞᓖᓋᓎᓛᓜ"), typeof(bool),
+            this.showWeekNumbers = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒼᓑᓘᓠᓀᓎᓎᓔᒷᓞᓖᓋᓎᓛᓜ"), typeof(bool),
                 false);
-            this.aan =
+            this.itemToolTip =
                 (ItemToolTip)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᒽᓘᓘᓕᒽᓒᓙ"), typeof(ItemToolTip),
                     Janus.Windows.TimeLine.ItemToolTip.UseToolTipText);
@@ -97,29 +97,29 @@ namespace Janus.Windows.TimeLine
             // Each timescale is rebuilt from scratch with an 8-point font and its own interval.
             // Its stored entry is applied only if one exists, so a layout without it keeps the
             // fresh default.
-            this.aee = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Day);
+            this.bottomTier = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Day);
             PropertyValue propertyValue = reader[global::b.a("ᒫᓘᓝᓝᓘᓖᒽᓒᓎᓛ")];
             if (propertyValue != null)
-                propertyValue.DeserializeObject(this.aee);
+                propertyValue.DeserializeObject(this.bottomTier);
 
-            this.aed = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Week);
+            this.middleTier = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Week);
             propertyValue = reader[global::b.a("ᒶᓒᓍᓍᓕᓎᒽᓒᓎᓛ")];
             if (propertyValue != null)
-                propertyValue.DeserializeObject(this.aed);
+                propertyValue.DeserializeObject(this.middleTier);
 
-            this.aec = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Month);
+            this.topTier = new Timescale(this, new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f), TimeLineInterval.Month);
             propertyValue = reader[global::b.a("ᒽᓘᓙᒽᓒᓎᓛ")];
             if (propertyValue != null)
-                propertyValue.DeserializeObject(this.aec);
+                propertyValue.DeserializeObject(this.topTier);
 
             // P is called only after all three timescales have been replaced, and before the
             // remaining values are read.
             this.P();
-            this.adt =
+            this.dayStart =
                 (TimeSpan)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓘᓛᓔᒼᓝᓊᓛᓝᒽᓒᓖᓎ"), typeof(TimeSpan),
                     new TimeSpan(8, 0, 0));
-            this.adu =
+            this.dayEnd =
                 (TimeSpan)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓘᓛᓔᒮᓗᓍᒽᓒᓖᓎ"), typeof(TimeSpan),
                     new TimeSpan(17, 0, 0));
@@ -127,33 +127,33 @@ namespace Janus.Windows.TimeLine
             // SaveBehaviorLayout compares against. Both expressions must stay identical.
             DayOfWeek defaultValue = DayOfWeek.Monday | DayOfWeek.Tuesday | DayOfWeek.Wednesday | DayOfWeek.Thursday |
                                      DayOfWeek.Friday;
-            this.adv =
+            this.workWeekStart =
                 (DayOfWeek)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓘᓛᓔᓀᓎᓎᓔ"), typeof(DayOfWeek),
                     defaultValue);
-            this.acw =
+            this.toolTipDelay =
                 (int)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒽᓘᓘᓕᒽᓒᓙᒭᓎᓕᓊᓢ"), typeof(int), 5000);
-            this.za =
+            this.allowExpandRowHeader =
                 (bool)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒪᓕᓕᓘᓠᒮᓡᓙᓊᓗᓍᒻᓘᓠᒱᓎᓊᓍᓎᓛ"),
                     typeof(bool), true);
-            this.zc =
+            this.groupMode =
                 (GroupMode)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᒰᓛᓘᓞᓙᒶᓘᓍᓎ"), typeof(GroupMode),
                     Janus.Windows.TimeLine.GroupMode.Default);
-            this.zb =
+            this.rowHeaderWidth =
                 (int)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓀᓒᓍᓝᓑ"), typeof(int),
                     120);
-            this.zd =
+            this.showLastGroupAsRowHeader =
                 (bool)
                 JanusLayoutReader.GetPropertyValue(reader,
                     global::b.a("ᒼᓑᓘᓠᒵᓊᓜᓝᒰᓛᓘᓞᓙᒪᓜᒻᓘᓠᒱᓎᓊᓍᓎᓛ"), typeof(bool), false);
-            this.aca =
+            this.allowMultiSelect =
                 (bool)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒶᓞᓕᓝᓒᒼᓎᓕᓎᓌᓝ"), typeof(bool), true);
-            this.yw = true;
+            this.layoutApplied = true;
         }
 
         /// <summary>
@@ -163,78 +163,78 @@ namespace Janus.Windows.TimeLine
         private void SaveBehaviorLayout(JanusLayoutWriter writer)
         {
             if (this.AcceptsTab != true)
-                writer.AddValue(global::b.a("ᒪᓌᓌᓎᓙᓝᓜᒽᓊᓋ"), this.afk);
+                writer.AddValue(global::b.a("ᒪᓌᓌᓎᓙᓝᓜᒽᓊᓋ"), this.acceptsTab);
             if (this.AllowItemDrag != Janus.Windows.TimeLine.AllowItemDrag.All)
-                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒲᓝᓎᓖᒭᓛᓊᓐ"), this.yk);
+                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒲᓝᓎᓖᒭᓛᓊᓐ"), this.allowItemDrag);
             if (this.DropDownNavigator != true)
-                writer.AddValue(global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒷᓊᓟᓒᓐᓊᓝᓘᓛ"), this.yl);
+                writer.AddValue(global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒷᓊᓟᓒᓐᓊᓝᓘᓛ"), this.dropDownNavigator);
             if (this.AllowEdit != true)
-                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒮᓍᓒᓝ"), this.yi);
-            if (this.afa != DayOfWeek.Sunday)
-                writer.AddValue(global::b.a("ᒯᓒᓛᓜᓝᒭᓊᓢᒸᓏᓀᓎᓎᓔ"), this.afa);
-            if (this.adx != Janus.Windows.TimeLine.HideSelection.HighlightInactive)
-                writer.AddValue(global::b.a("ᒱᓒᓍᓎᒼᓎᓕᓎᓌᓝᓒᓘᓗ"), this.adx);
-            if (this.aev != Janus.Windows.TimeLine.ImageSource.ExternalImageList)
-                writer.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒼᓘᓞᓛᓌᓎ"), this.aev);
-            if (this.aal != string.Empty)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒹᓛᓎᓏᓒᓡ"), this.aal);
-            if (this.aam != string.Empty)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒼᓞᓏᓏᓒᓡ"), this.aam);
+                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒮᓍᓒᓝ"), this.allowEdit);
+            if (this.firstDayOfWeek != DayOfWeek.Sunday)
+                writer.AddValue(global::b.a("ᒯᓒᓛᓜᓝᒭᓊᓢᒸᓏᓀᓎᓎᓔ"), this.firstDayOfWeek);
+            if (this.hideSelection != Janus.Windows.TimeLine.HideSelection.HighlightInactive)
+                writer.AddValue(global::b.a("ᒱᓒᓍᓎᒼᓎᓕᓎᓌᓝᓒᓘᓗ"), this.hideSelection);
+            if (this.imageSource != Janus.Windows.TimeLine.ImageSource.ExternalImageList)
+                writer.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒼᓘᓞᓛᓌᓎ"), this.imageSource);
+            if (this.itemToolTipMember != string.Empty)
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒹᓛᓎᓏᓒᓡ"), this.itemToolTipMember);
+            if (this.itemToolTipFormat != string.Empty)
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒼᓞᓏᓏᓒᓡ"), this.itemToolTipFormat);
             if (this.ShouldSerializeMinDate() != false)
-                writer.AddValue(global::b.a("ᒶᓒᓗᒭᓊᓝᓎ"), this.abt);
+                writer.AddValue(global::b.a("ᒶᓒᓗᒭᓊᓝᓎ"), this.minDate);
             if (this.ShouldSerializeMaxDate() != false)
-                writer.AddValue(global::b.a("ᒶᓊᓡᒭᓊᓝᓎ"), this.abu);
+                writer.AddValue(global::b.a("ᒶᓊᓡᒭᓊᓝᓎ"), this.maxDate);
             if (this.MouseWheelBehavior != Janus.Windows.TimeLine.MouseWheelBehavior.Automatic)
                 writer.AddValue(global::b.a("ᒶᓘᓞᓜᓎᓀᓑᓎᓎᓕᒫᓎᓑᓊᓟᓒᓘᓛ"), this.MouseWheelBehavior);
             if (this.VerticalScrollBar != Janus.Windows.TimeLine.VerticalScrollBar.Automatic)
                 writer.AddValue(global::b.a("ᒿᓎᓛᓝᓒᓌᓊᓕᒼᓌᓛᓘᓕᓕᒫᓊᓛ"), this.VerticalScrollBar);
-            if (this.aez != CalendarWeekRule.FirstDay)
-                writer.AddValue(global::b.a("ᓀᓎᓎᓔᒻᓞᓕᓎ"), this.aez);
-            if (this.afe != global::b.a("ᓂᓎᓊᓛ"))
-                writer.AddValue(global::b.a("ᓂᓎᓊᓛᒽᓎᓡᓝ"), this.afe);
-            if (this.afg != global::b.a("ᓀᓎᓎᓔ"))
-                writer.AddValue(global::b.a("ᓀᓎᓎᓔᒽᓎᓡᓝ"), this.afg);
-            if (this.aff != false)
-                writer.AddValue(global::b.a("ᒼᓑᓘᓠᓀᓎᓎᓔᒷᓞᓖᓋᓎᓛᓜ"), this.aff);
-            if (this.yj != true)
-                writer.AddValue(global::b.a("ᒯᓘᓛᓌᓎᒭᓛᓘᓙᒸᓗᒲᓗᓝᓎᓛᓟᓊᓕᓜ"), this.yj);
-            if (this.aef != Janus.Windows.TimeLine.TimescaleTiers.TwoTiers)
-                writer.AddValue(global::b.a("ᒽᓒᓖᓎᓜᓌᓊᓕᓎᒽᓒᓎᓛᓜ"), this.aef);
+            if (this.calendarWeekRule != CalendarWeekRule.FirstDay)
+                writer.AddValue(global::b.a("ᓀᓎᓎᓔᒻᓞᓕᓎ"), this.calendarWeekRule);
+            if (this.yearText != global::b.a("ᓂᓎᓊᓛ"))
+                writer.AddValue(global::b.a("ᓂᓎᓊᓛᒽᓎᓡᓝ"), this.yearText);
+            if (this.weekText != global::b.a("ᓀᓎᓎᓔ"))
+                writer.AddValue(global::b.a("ᓀᓎᓎᓔᒽᓎᓡᓝ"), this.weekText);
+            if (this.showWeekNumbers != false)
+                writer.AddValue(global::b.a("ᒼᓑᓘᓠᓀᓎᓎᓔᒷᓞᓖᓋᓎᓛᓜ"), this.showWeekNumbers);
+            if (this.forceDropOnIntervals != true)
+                writer.AddValue(global::b.a("ᒯᓘᓛᓌᓎᒭᓛᓘᓙᒸᓗᒲᓗᓝᓎᓛᓟᓊᓕᓜ"), this.forceDropOnIntervals);
+            if (this.timescaleTiers != Janus.Windows.TimeLine.TimescaleTiers.TwoTiers)
+                writer.AddValue(global::b.a("ᒽᓒᓖᓎᓜᓌᓊᓕᓎᒽᓒᓎᓛᓜ"), this.timescaleTiers);
             // A timescale is written only when its ary returns true. Otherwise loading rebuilds it
             // from the constructor defaults.
-            if (this.aee.ary() != false)
-                writer.AddValue(global::b.a("ᒫᓘᓝᓝᓘᓖᒽᓒᓎᓛ"), this.aee);
-            if (this.aed.ary() != false)
-                writer.AddValue(global::b.a("ᒶᓒᓍᓍᓕᓎᒽᓒᓎᓛ"), this.aed);
-            if (this.aec.ary() != false)
-                writer.AddValue(global::b.a("ᒽᓘᓙᒽᓒᓎᓛ"), this.aec);
+            if (this.bottomTier.ary() != false)
+                writer.AddValue(global::b.a("ᒫᓘᓝᓝᓘᓖᒽᓒᓎᓛ"), this.bottomTier);
+            if (this.middleTier.ary() != false)
+                writer.AddValue(global::b.a("ᒶᓒᓍᓍᓕᓎᒽᓒᓎᓛ"), this.middleTier);
+            if (this.topTier.ary() != false)
+                writer.AddValue(global::b.a("ᒽᓘᓙᒽᓒᓎᓛ"), this.topTier);
             // 5000 must match the default used when loading.
-            if (this.acw != 5000)
-                writer.AddValue(global::b.a("ᒽᓘᓘᓕᒽᓒᓙᒭᓎᓕᓊᓢ"), this.acw);
+            if (this.toolTipDelay != 5000)
+                writer.AddValue(global::b.a("ᒽᓘᓘᓕᒽᓒᓙᒭᓎᓕᓊᓢ"), this.toolTipDelay);
             if (this.ItemToolTip !=
                 Janus.Windows.TimeLine.ItemToolTip.UseToolTipText)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᒽᓘᓘᓕᒽᓒᓙ"), this.aan);
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᒽᓘᓘᓕᒽᓒᓙ"), this.itemToolTip);
             if (this.ShouldSerializeWorkStartTime() != false)
-                writer.AddValue(global::b.a("ᓀᓘᓛᓔᒼᓝᓊᓛᓝᒽᓒᓖᓎ"), this.adt);
+                writer.AddValue(global::b.a("ᓀᓘᓛᓔᒼᓝᓊᓛᓝᒽᓒᓖᓎ"), this.dayStart);
             if (this.ShouldSerializeWorkEndTime() != false)
-                writer.AddValue(global::b.a("ᓀᓘᓛᓔᒮᓗᓍᒽᓒᓖᓎ"), this.adu);
+                writer.AddValue(global::b.a("ᓀᓘᓛᓔᒮᓗᓍᒽᓒᓖᓎ"), this.dayEnd);
             DayOfWeek dayOfWeek = DayOfWeek.Monday | DayOfWeek.Tuesday | DayOfWeek.Wednesday | DayOfWeek.Thursday |
                                   DayOfWeek.Friday;
-            if (this.adv != dayOfWeek)
-                writer.AddValue(global::b.a("ᓀᓘᓛᓔᓀᓎᓎᓔ"), this.adv);
-            if (this.za != true)
-                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒮᓡᓙᓊᓗᓍᒻᓘᓠᒱᓎᓊᓍᓎᓛ"), this.za);
-            if (this.zc != Janus.Windows.TimeLine.GroupMode.Default)
-                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᒰᓛᓘᓞᓙᒶᓘᓍᓎ"), this.zc);
-            if (this.zb != 120)
-                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓀᓒᓍᓝᓑ"), this.zb);
-            if (this.zd != false)
-                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒵᓊᓜᓝᒰᓛᓘᓞᓙᒪᓜᒻᓘᓠᒱᓎᓊᓍᓎᓛ"), this.zd);
-            // When aca is true the method returns here. Any value added after this point would be
+            if (this.workWeekStart != dayOfWeek)
+                writer.AddValue(global::b.a("ᓀᓘᓛᓔᓀᓎᓎᓔ"), this.workWeekStart);
+            if (this.allowExpandRowHeader != true)
+                writer.AddValue(global::b.a("ᒪᓕᓕᓘᓠᒮᓡᓙᓊᓗᓍᒻᓘᓠᒱᓎᓊᓍᓎᓛ"), this.allowExpandRowHeader);
+            if (this.groupMode != Janus.Windows.TimeLine.GroupMode.Default)
+                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᒰᓛᓘᓞᓙᒶᓘᓍᓎ"), this.groupMode);
+            if (this.rowHeaderWidth != 120)
+                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓀᓒᓍᓝᓑ"), this.rowHeaderWidth);
+            if (this.showLastGroupAsRowHeader != false)
+                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒵᓊᓜᓝᒰᓛᓘᓞᓙᒪᓜᒻᓘᓠᒱᓎᓊᓍᓎᓛ"), this.showLastGroupAsRowHeader);
+            // When allowMultiSelect is true the method returns here. Any value added after this point would be
             // skipped in that case, so new entries belong above it.
-            if (this.aca == true)
+            if (this.allowMultiSelect == true)
                 return;
-            writer.AddValue(global::b.a("ᒶᓞᓕᓝᓒᒼᓎᓕᓎᓌᓝ"), this.aca);
+            writer.AddValue(global::b.a("ᒶᓞᓕᓝᓒᒼᓎᓕᓎᓌᓝ"), this.allowMultiSelect);
         }
 
         /// <summary>
@@ -243,7 +243,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void SaveCalendarLayout(JanusLayoutWriter writer)
         {
-            writer.AddValue(global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒬᓊᓕᓎᓗᓍᓊᓛ"), this.xy);
+            writer.AddValue(global::b.a("ᒭᓛᓘᓙᒭᓘᓠᓗᒬᓊᓕᓎᓗᓍᓊᓛ"), this.dropDownCalendar);
         }
 
         /// <summary>
@@ -255,69 +255,69 @@ namespace Janus.Windows.TimeLine
             if (this.ShouldSerializeBackColor() != false)
                 writer.AddValue(global::b.a("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"), this.BackColor);
             if (this.ShouldSerializeBlendColor() != false)
-                writer.AddValue(global::b.a("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"), this.abo);
+                writer.AddValue(global::b.a("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"), this.blendColor);
             if (this.ShouldSerializeGroupRowsFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒰᓛᓘᓞᓙᒻᓘᓠᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aek);
+                writer.AddValue(global::b.a("ᒰᓛᓘᓞᓙᒻᓘᓠᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.groupRowFormatStyle);
             if (this.ShouldSerializeItemsBarFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒫᓊᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aei);
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒫᓊᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.itemsBarFormatStyle);
             if (this.ShouldSerializeItemsFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.adz);
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.itemFormatStyle);
             if (this.ShouldSerializeLowerScaleTierFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒵᓘᓠᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aeg);
+                writer.AddValue(global::b.a("ᒵᓘᓠᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.lowerScaleTierFormatStyle);
             if (this.ShouldSerializeUpperScaleTiersFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒾᓙᓙᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aeh);
-            if (this.aeb.ShouldSerialize() != false)
-                writer.AddValue(global::b.a("ᓀᓘᓛᓔᓒᓗᓐᒽᓒᓖᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aeb);
-            if (this.aea.ShouldSerialize() != false)
-                writer.AddValue(global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aea);
-            if (this.aej.ShouldSerialize() != false)
-                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.aej);
+                writer.AddValue(global::b.a("ᒾᓙᓙᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.upperScaleTiersFormatStyle);
+            if (this.workingTimeFormatStyle.ShouldSerialize() != false)
+                writer.AddValue(global::b.a("ᓀᓘᓛᓔᓒᓗᓐᒽᓒᓖᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.workingTimeFormatStyle);
+            if (this.timeLineFormatStyle.ShouldSerialize() != false)
+                writer.AddValue(global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.timeLineFormatStyle);
+            if (this.rowHeadersFormatStyle.ShouldSerialize() != false)
+                writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.rowHeadersFormatStyle);
             if (this.ShouldSerializeScrollBarStyle() != false)
                 writer.AddValue(global::b.a("ᒼᓌᓛᓘᓕᓕᒫᓊᓛᒼᓝᓢᓕᓎ"), this.hs);
             if (this.ShouldSerializeSelectedFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.adw);
+                writer.AddValue(global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.selectedFormatStyle);
             if (this.ShouldSerializeSelectedInactiveFormatStyle() != false)
-                writer.AddValue(global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.ady);
+                writer.AddValue(global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.selectedInactiveFormatStyle);
             // Only a non-null image is written, so a missing entry on load means no background
             // image.
             if (this.BackgroundImage != null)
                 writer.AddValue(global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎ"), this.BackgroundImage);
-            if (this.ads !=
+            if (this.backgroundImageDrawMode !=
                 Janus.Windows.TimeLine.BackgroundImageDrawMode.Stretch)
-                writer.AddValue(global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), this.ads);
+                writer.AddValue(global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), this.backgroundImageDrawMode);
             if (this.BorderStyle != Janus.Windows.TimeLine.BorderStyle.SunkenLight3D)
                 writer.AddValue(global::b.a("ᒫᓘᓛᓍᓎᓛᒼᓝᓢᓕᓎ"), this.BorderStyle);
-            if (this.abm != 255)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊ"), this.abm);
-            if (this.abj != AlphaMode.Opaque)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.abj);
-            if (this.abk != AlphaMode.Mask)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.abk);
-            // abn is widened to double and written only when it is nonzero.
-            if ((double) this.abn != 0.0)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), this.abn);
-            if (this.abl != AlphaMode.Mask)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒯᓘᓛᓎᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.abl);
-            if (this.abg != -1)
-                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᓜᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"), this.abg);
-            if (this.ael != 20)
-                writer.AddValue(global::b.a("ᒰᓛᓘᓞᓙᒲᓗᓍᓎᓗᓝ"), this.ael);
-            if (this.aem != Appearance.Light3D)
-                writer.AddValue(global::b.a("ᒱᓎᓊᓍᓎᓛᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"), this.aem);
-            if (this.aen != Janus.Windows.TimeLine.ItemsLineStyle.None)
-                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.aen);
-            if (this.afc != Janus.Windows.TimeLine.GridLineStyle.None)
-                writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.afc);
-            if (this.afb != Janus.Windows.TimeLine.GridLines.None)
-                writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᓜ"), this.afb);
+            if (this.alphaLevel != 255)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊ"), this.alphaLevel);
+            if (this.alphaMode != AlphaMode.Opaque)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.alphaMode);
+            if (this.backColorAlphaMode != AlphaMode.Mask)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.backColorAlphaMode);
+            // blend is widened to double and written only when it is nonzero.
+            if ((double) this.blend != 0.0)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), this.blend);
+            if (this.foreColorAlphaMode != AlphaMode.Mask)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒯᓘᓛᓎᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.foreColorAlphaMode);
+            if (this.itemImageIndex != -1)
+                writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᓜᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"), this.itemImageIndex);
+            if (this.groupIndent != 20)
+                writer.AddValue(global::b.a("ᒰᓛᓘᓞᓙᒲᓗᓍᓎᓗᓝ"), this.groupIndent);
+            if (this.appearance != Appearance.Light3D)
+                writer.AddValue(global::b.a("ᒱᓎᓊᓍᓎᓛᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"), this.appearance);
+            if (this.itemsLineStyle != Janus.Windows.TimeLine.ItemsLineStyle.None)
+                writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.itemsLineStyle);
+            if (this.gridLineStyle != Janus.Windows.TimeLine.GridLineStyle.None)
+                writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.gridLineStyle);
+            if (this.gridLines != Janus.Windows.TimeLine.GridLines.None)
+                writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᓜ"), this.gridLines);
             if (this.FlatBorderColor != SystemColors.ControlDark)
                 writer.AddValue(global::b.a("ᒯᓕᓊᓝᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), this.FlatBorderColor);
             if (this.MaximumLabelLength != -1)
-                writer.AddValue(global::b.a("ᒶᓊᓡᓒᓖᓞᓖᒵᓊᓋᓎᓕᓀᓒᓍᓝᓑ"), this.abz);
+                writer.AddValue(global::b.a("ᒶᓊᓡᓒᓖᓞᓖᒵᓊᓋᓎᓕᓀᓒᓍᓝᓑ"), this.maximumLabelLength);
             if (this.ShowItemsDurationBar != true)
-                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒲᓝᓎᓖᓜᒭᓞᓛᓊᓝᓒᓘᓗᒫᓊᓛ"), this.abx);
-            if (this.aby != true)
-                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒵᓊᓋᓎᓕ"), this.aby);
+                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒲᓝᓎᓖᓜᒭᓞᓛᓊᓝᓒᓘᓗᒫᓊᓛ"), this.showItemsDurationBar);
+            if (this.showLabel != true)
+                writer.AddValue(global::b.a("ᒼᓑᓘᓠᒵᓊᓋᓎᓕ"), this.showLabel);
 
             // The property is read once into a local, so the same value is compared and written.
             ThemedArea themedAreas = this.ThemedAreas;
@@ -325,7 +325,7 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"), themedAreas);
 
             if (this.ShouldSerializeWatermarkImage() != false)
-                writer.AddValue(global::b.a("ᓀᓊᓝᓎᓛᓖᓊᓛᓔᒲᓖᓊᓐᓎ"), this.afi);
+                writer.AddValue(global::b.a("ᓀᓊᓝᓎᓛᓖᓊᓛᓔᒲᓖᓊᓐᓎ"), this.watermarkImage);
             // Compared by Equals rather than by reference, so a separate Font instance equal to
             // Control.DefaultFont is not written.
             if (!this.Font.Equals(Control.DefaultFont))

@@ -20,12 +20,12 @@ namespace Janus.Windows.TimeLine
         private void SetDataBinding(object dataSource, BindingMemberInfo dataMember, bool force)
         {
             b(dataSource == null);
-            // While aey is set, the pair is only stored. A later call, such as the one from
-            // OnBindingContextChanged, passes ym and yx back in to bind them.
-            if (aey)
+            // While inInit is set, the pair is only stored. A later call, such as the one from
+            // OnBindingContextChanged, passes dataSource and dataMember back in to bind them.
+            if (inInit)
             {
-                ym = dataSource;
-                yx = dataMember;
+                dataSource = dataSource;
+                dataMember = dataMember;
                 return;
             }
             // With no list manager installed, the binding is rebuilt even when the source and
@@ -36,21 +36,21 @@ namespace Janus.Windows.TimeLine
             }
             if (!u())
             {
-                bool dataSourceChanged = ym != dataSource;
-                bool dataMemberChanged = !yx.Equals(dataMember);
+                bool dataSourceChanged = dataSource != dataSource;
+                bool dataMemberChanged = !dataMember.Equals(dataMember);
                 if (force || dataSourceChanged || dataMemberChanged)
                 {
                     // The Disposed handler moves from the old source to the new one, so only the
                     // current source can clear the binding through DataSource_Disposed.
-                    if (ym is IComponent)
+                    if (dataSource is IComponent)
                     {
-                        ((IComponent)ym).Disposed -= DataSource_Disposed;
+                        ((IComponent)dataSource).Disposed -= DataSource_Disposed;
                     }
-                    ym = dataSource;
-                    yx = dataMember;
-                    if (ym is IComponent)
+                    dataSource = dataSource;
+                    dataMember = dataMember;
+                    if (dataSource is IComponent)
                     {
-                        ((IComponent)ym).Disposed += DataSource_Disposed;
+                        ((IComponent)dataSource).Disposed += DataSource_Disposed;
                     }
                     CurrencyManager currencyManager = null;
                     // A null or DBNull source, or a missing BindingContext, leaves the manager
@@ -60,18 +60,18 @@ namespace Janus.Windows.TimeLine
                     {
                         currencyManager = (CurrencyManager)BindingContext[dataSource, dataMember.BindingMember];
                     }
-                    if (yy != currencyManager)
+                    if (currencyManager != currencyManager)
                     {
-                        yy = currencyManager;
+                        currencyManager = currencyManager;
                     }
                     if (dataSourceChanged || dataMemberChanged || force)
                     {
                         // SetListManager rewires events only for a different manager. With the
                         // same manager and force set, x() rebuilds without touching the event
                         // subscriptions.
-                        if (GetListManager() != yy)
+                        if (GetListManager() != currencyManager)
                         {
-                            SetListManager(yy);
+                            SetListManager(currencyManager);
                         }
                         else if (force)
                         {
@@ -82,29 +82,29 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                // If aas is still null after v(), nothing is bound in this branch.
-                if (aas == null)
+                // If bindingDataSource is still null after v(), nothing is bound in this branch.
+                if (bindingDataSource == null)
                 {
                     force = true;
                     v();
                 }
-                if (aas != null && BindingContext != null && force)
+                if (bindingDataSource != null && BindingContext != null && force)
                 {
-                    SetListManager((CurrencyManager)BindingContext[aas]);
+                    SetListManager((CurrencyManager)BindingContext[bindingDataSource]);
                 }
             }
         }
 
         private void UpdateFormatStyles()
         {
-            aeh.a(VisualStyle);
-            aeg.a(VisualStyle);
-            aek.a(VisualStyle);
-            aej.a(VisualStyle);
-            adw.a(VisualStyle);
-            if (xy != null)
+            upperScaleTiersFormatStyle.a(VisualStyle);
+            lowerScaleTierFormatStyle.a(VisualStyle);
+            groupRowFormatStyle.a(VisualStyle);
+            rowHeadersFormatStyle.a(VisualStyle);
+            selectedFormatStyle.a(VisualStyle);
+            if (dropDownCalendar != null)
             {
-                xy.v();
+                dropDownCalendar.v();
             }
         }
 
@@ -150,10 +150,10 @@ namespace Janus.Windows.TimeLine
                     ApplyVisualStyle(UpperScaleTiersFormatStyle, theme);
                     break;
                 case ThemedArea.DropDownCalendar:
-                    xy.a(theme);
+                    dropDownCalendar.a(theme);
                     break;
                 case ThemedArea.GroupRows:
-                    ApplyVisualStyle(aek, theme);
+                    ApplyVisualStyle(groupRowFormatStyle, theme);
                     break;
             }
             // Invalidate(true) repaints child controls as well.
@@ -164,9 +164,9 @@ namespace Janus.Windows.TimeLine
         {
             base.OnSystemColorsChanged(e);
             UpdateFormatStyles();
-            if (xy != null)
+            if (dropDownCalendar != null)
             {
-                xy.v();
+                dropDownCalendar.v();
             }
         }
 
@@ -177,7 +177,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         protected override void OnBindingContextChanged(EventArgs e)
         {
-            SetDataBinding(ym, yx, false);
+            SetDataBinding(dataSource, dataMember, false);
             base.OnBindingContextChanged(e);
         }
 
@@ -195,11 +195,11 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private bool IsBindingFieldValid(BindingMemberInfo member)
         {
-            if (yy == null)
+            if (currencyManager == null)
             {
                 return false;
             }
-            PropertyDescriptorCollection itemProperties = yy.GetItemProperties();
+            PropertyDescriptorCollection itemProperties = currencyManager.GetItemProperties();
             int count = itemProperties.Count;
             bool result = false;
             for (int i = 0; i < count; i++)
@@ -213,12 +213,12 @@ namespace Janus.Windows.TimeLine
             return result;
         }
 
-        protected CurrencyManager CurrencyManager => yy;
+        protected CurrencyManager CurrencyManager => currencyManager;
 
         [Localizable(true)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [Browsable(false)]
-        public TimeLineGroupCollection Groups => yz;
+        public TimeLineGroupCollection Groups => groups;
 
         [Category("Groups & Filter")]
         [DefaultValue(true)]
@@ -227,13 +227,13 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return za;
+                return allowExpandRowHeader;
             }
             set
             {
-                if (za != value)
+                if (allowExpandRowHeader != value)
                 {
-                    za = value;
+                    allowExpandRowHeader = value;
                     K();
                 }
             }
@@ -246,13 +246,13 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return zb;
+                return rowHeaderWidth;
             }
             set
             {
-                if (zb != value)
+                if (rowHeaderWidth != value)
                 {
-                    zb = value;
+                    rowHeaderWidth = value;
                     K();
                 }
             }
@@ -265,28 +265,28 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return zc;
+                return groupMode;
             }
             set
             {
-                if (zc != value)
+                if (groupMode != value)
                 {
-                    zc = value;
+                    groupMode = value;
                     M();
                 }
             }
         }
 
         /// <summary>
-        /// Default takes its value from adr; any other mode is returned as set.
+        /// Default takes its value from defaultGroupMode; any other mode is returned as set.
         /// </summary>
         internal GroupMode GetRowHeaderGroupMode()
         {
-            if (zc == GroupMode.Default)
+            if (groupMode == GroupMode.Default)
             {
-                return adr;
+                return defaultGroupMode;
             }
-            return zc;
+            return groupMode;
         }
 
         [Category("Groups & Filter")]
@@ -296,13 +296,13 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return zd;
+                return showLastGroupAsRowHeader;
             }
             set
             {
-                if (zd != value)
+                if (showLastGroupAsRowHeader != value)
                 {
-                    zd = value;
+                    showLastGroupAsRowHeader = value;
                     K();
                 }
             }
@@ -315,7 +315,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void UpdateItemFromLayout(TimeLineItem item, JanusLayoutReader reader)
         {
-            object dataItem = ze.List[item.ajl];
+            object dataItem = listManager.List[item.ajl];
             if (dataItem is IEditableObject)
             {
                 ((IEditableObject)dataItem).BeginEdit();
@@ -323,12 +323,12 @@ namespace Janus.Windows.TimeLine
             a(dataItem, z(), item.StartTime, item.ajl);
             a(dataItem, A(), item.EndTime, item.ajl);
             a(dataItem, B(), item.Text, item.ajl);
-            // fieldIndex counts every field in abi order, including fields with no stored value,
+            // fieldIndex counts every field in fields order, including fields with no stored value,
             // so each field keeps its numbered name. A null value leaves that field unchanged. For
             // example, if only fields 0 and 2 have stored values, those two are written and field
             // 1 keeps its value.
             int fieldIndex = 0;
-            foreach (TimeLineField field in abi)
+            foreach (TimeLineField field in fields)
             {
                 object propertyValue = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + fieldIndex, field.Type, null);
                 if (propertyValue != null)
@@ -341,73 +341,73 @@ namespace Janus.Windows.TimeLine
             {
                 ((IEditableObject)dataItem).EndEdit();
             }
-            // Without a filter the item is always added to abd; with one, it is added only if it
+            // Without a filter the item is always added to items; with one, it is added only if it
             // passes.
             if (FilterConditionApplied != null)
             {
                 if (FilterConditionApplied.b(item))
                 {
-                    abd.c(item);
+                    items.c(item);
                 }
             }
             else
             {
-                abd.c(item);
+                items.c(item);
             }
         }
 
         /// <summary>
-        /// Must see the same ze as the matching WireListEvents call. An IBindingList is unhooked
+        /// Must see the same listManager as the matching WireListEvents call. An IBindingList is unhooked
         /// from ListChanged, and any other list from CurrencyManager.ItemChanged.
         /// </summary>
         private void UnwireListEvents()
         {
-            if (ze != null)
+            if (listManager != null)
             {
-                if (typeof(IBindingList).IsAssignableFrom(ze.List.GetType()))
+                if (typeof(IBindingList).IsAssignableFrom(listManager.List.GetType()))
                 {
-                    aah = (IBindingList)ze.List;
-                    aah.ListChanged -= List_ListChanged;
+                    bindingList = (IBindingList)listManager.List;
+                    bindingList.ListChanged -= List_ListChanged;
                 }
                 else
                 {
-                    ze.ItemChanged -= CurrencyManager_ItemChanged;
+                    listManager.ItemChanged -= CurrencyManager_ItemChanged;
                 }
             }
         }
 
         private void WireListEvents()
         {
-            if (ze != null)
+            if (listManager != null)
             {
-                if (typeof(IBindingList).IsAssignableFrom(ze.List.GetType()))
+                if (typeof(IBindingList).IsAssignableFrom(listManager.List.GetType()))
                 {
-                    aah = (IBindingList)ze.List;
-                    aah.ListChanged += List_ListChanged;
+                    bindingList = (IBindingList)listManager.List;
+                    bindingList.ListChanged += List_ListChanged;
                 }
                 else
                 {
-                    ze.ItemChanged += CurrencyManager_ItemChanged;
+                    listManager.ItemChanged += CurrencyManager_ItemChanged;
                 }
             }
         }
 
         internal CurrencyManager GetListManager()
         {
-            return ze;
+            return listManager;
         }
 
         /// <summary>
-        /// Order matters here. Events are unwired from the old manager before ze changes, because
-        /// UnwireListEvents picks the event by the type of ze.List. Events are wired only after x()
+        /// Order matters here. Events are unwired from the old manager before listManager changes, because
+        /// UnwireListEvents picks the event by the type of listManager.List. Events are wired only after x()
         /// runs, so list changes raised during it are not handled.
         /// </summary>
         internal void SetListManager(CurrencyManager listManager)
         {
-            if (ze != listManager)
+            if (listManager != listManager)
             {
                 UnwireListEvents();
-                ze = listManager;
+                listManager = listManager;
                 x();
                 WireListEvents();
             }
@@ -427,17 +427,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zf, value);
+                base.Events.AddHandler(EventSelectedItemsChanged, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zf, value);
+                base.Events.RemoveHandler(EventSelectedItemsChanged, value);
             }
         }
 
         protected virtual void OnSelectedItemsChanged(EventArgs e)
         {
-            if (base.Events[zf] is EventHandler eventHandler)
+            if (base.Events[EventSelectedItemsChanged] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -448,17 +448,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zg, value);
+                base.Events.AddHandler(EventEditingItem, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zg, value);
+                base.Events.RemoveHandler(EventEditingItem, value);
             }
         }
 
         protected virtual void OnEditingItem(ItemCancelEventArgs e)
         {
-            if (base.Events[zg] is ItemCancelEventHandler itemCancelEventHandler)
+            if (base.Events[EventEditingItem] is ItemCancelEventHandler itemCancelEventHandler)
             {
                 itemCancelEventHandler(this, e);
             }
@@ -469,17 +469,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zh, value);
+                base.Events.AddHandler(EventFormattingGroupRow, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zh, value);
+                base.Events.RemoveHandler(EventFormattingGroupRow, value);
             }
         }
 
         protected virtual void OnFormattingGroupRow(FormattingGroupRowEventArgs e)
         {
-            if (base.Events[zh] is FormattingGroupRowEventHandler formattingGroupRowEventHandler)
+            if (base.Events[EventFormattingGroupRow] is FormattingGroupRowEventHandler formattingGroupRowEventHandler)
             {
                 formattingGroupRowEventHandler(this, e);
             }
@@ -489,17 +489,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zi, value);
+                base.Events.AddHandler(EventFilterApplied, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zi, value);
+                base.Events.RemoveHandler(EventFilterApplied, value);
             }
         }
 
         protected virtual void OnFilterApplied(EventArgs e)
         {
-            if (base.Events[zi] is EventHandler eventHandler)
+            if (base.Events[EventFilterApplied] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -510,17 +510,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zj, value);
+                base.Events.AddHandler(EventItemRead, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zj, value);
+                base.Events.RemoveHandler(EventItemRead, value);
             }
         }
 
         protected virtual void OnItemRead(ItemEventArgs e)
         {
-            if (base.Events[zj] is ItemEventHandler itemEventHandler)
+            if (base.Events[EventItemRead] is ItemEventHandler itemEventHandler)
             {
                 itemEventHandler(this, e);
             }
@@ -531,17 +531,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zk, value);
+                base.Events.AddHandler(EventApplyingFilter, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zk, value);
+                base.Events.RemoveHandler(EventApplyingFilter, value);
             }
         }
 
         protected virtual void OnApplyingFilter(CancelEventArgs e)
         {
-            if (base.Events[zk] is CancelEventHandler cancelEventHandler)
+            if (base.Events[EventApplyingFilter] is CancelEventHandler cancelEventHandler)
             {
                 cancelEventHandler(this, e);
             }
@@ -552,17 +552,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zl, value);
+                base.Events.AddHandler(EventValidatingItemText, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zl, value);
+                base.Events.RemoveHandler(EventValidatingItemText, value);
             }
         }
 
         protected virtual void OnValidatingItemText(ValidatingItemTextEventArgs e)
         {
-            if (base.Events[zl] is ValidatingItemTextEventHandler validatingItemTextEventHandler)
+            if (base.Events[EventValidatingItemText] is ValidatingItemTextEventHandler validatingItemTextEventHandler)
             {
                 validatingItemTextEventHandler(this, e);
             }
@@ -573,17 +573,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zm, value);
+                base.Events.AddHandler(EventItemDropped, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zm, value);
+                base.Events.RemoveHandler(EventItemDropped, value);
             }
         }
 
         protected virtual void OnItemDropped(ItemEventArgs e)
         {
-            if (base.Events[zm] is ItemEventHandler itemEventHandler)
+            if (base.Events[EventItemDropped] is ItemEventHandler itemEventHandler)
             {
                 itemEventHandler(this, e);
             }
@@ -594,17 +594,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zn, value);
+                base.Events.AddHandler(EventDroppingItem, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zn, value);
+                base.Events.RemoveHandler(EventDroppingItem, value);
             }
         }
 
         protected virtual void OnDroppingItem(DroppingItemEventArgs e)
         {
-            if (base.Events[zn] is DroppingItemEventHandler droppingItemEventHandler)
+            if (base.Events[EventDroppingItem] is DroppingItemEventHandler droppingItemEventHandler)
             {
                 droppingItemEventHandler(this, e);
             }
@@ -615,17 +615,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zo, value);
+                base.Events.AddHandler(EventItemDrag, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zo, value);
+                base.Events.RemoveHandler(EventItemDrag, value);
             }
         }
 
         protected virtual void OnItemDrag(ItemDragEventArgs e)
         {
-            if (base.Events[zo] is ItemDragEventHandler itemDragEventHandler)
+            if (base.Events[EventItemDrag] is ItemDragEventHandler itemDragEventHandler)
             {
                 itemDragEventHandler(this, e);
             }
@@ -636,17 +636,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zp, value);
+                base.Events.AddHandler(EventDraggingItem, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zp, value);
+                base.Events.RemoveHandler(EventDraggingItem, value);
             }
         }
 
         protected virtual void OnDraggingItem(DraggingItemEventArgs e)
         {
-            if (base.Events[zp] is DraggingItemEventHandler draggingItemEventHandler)
+            if (base.Events[EventDraggingItem] is DraggingItemEventHandler draggingItemEventHandler)
             {
                 draggingItemEventHandler(this, e);
             }
@@ -657,17 +657,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zq, value);
+                base.Events.AddHandler(EventGetNewObject, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zq, value);
+                base.Events.RemoveHandler(EventGetNewObject, value);
             }
         }
 
         protected virtual void OnGetNewObject(GetNewObjectEventArgs e)
         {
-            if (base.Events[zq] is GetNewObjectEventHandler getNewObjectEventHandler)
+            if (base.Events[EventGetNewObject] is GetNewObjectEventHandler getNewObjectEventHandler)
             {
                 getNewObjectEventHandler(this, e);
             }
@@ -678,21 +678,21 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zr, value);
+                base.Events.AddHandler(EventAddingItem, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zr, value);
+                base.Events.RemoveHandler(EventAddingItem, value);
             }
         }
 
         /// <summary>
-        /// While yt is set, AddingItem is not raised and the add is always allowed. Otherwise a
+        /// While layoutLoading is set, AddingItem is not raised and the add is always allowed. Otherwise a
         /// handler may cancel it.
         /// </summary>
         internal bool CanAddItem(TimeLineItem item)
         {
-            if (yt)
+            if (layoutLoading)
             {
                 return true;
             }
@@ -703,7 +703,7 @@ namespace Janus.Windows.TimeLine
 
         protected virtual void OnAddingItem(ItemCancelEventArgs e)
         {
-            if (base.Events[zr] is ItemCancelEventHandler itemCancelEventHandler)
+            if (base.Events[EventAddingItem] is ItemCancelEventHandler itemCancelEventHandler)
             {
                 itemCancelEventHandler(this, e);
             }
@@ -714,20 +714,20 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zs, value);
+                base.Events.AddHandler(EventItemChanging, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zs, value);
+                base.Events.RemoveHandler(EventItemChanging, value);
             }
         }
 
         /// <summary>
-        /// Suppressed while yt is set, as are ItemChanged, ItemAdded and ItemRemoved.
+        /// Suppressed while layoutLoading is set, as are ItemChanged, ItemAdded and ItemRemoved.
         /// </summary>
         internal void RaiseItemChanging(ItemChangeCancelEventArgs e)
         {
-            if (!yt)
+            if (!layoutLoading)
             {
                 OnItemChanging(e);
             }
@@ -735,7 +735,7 @@ namespace Janus.Windows.TimeLine
 
         protected virtual void OnItemChanging(ItemChangeCancelEventArgs e)
         {
-            if (base.Events[zs] is ItemChangeCancelEventHandler itemChangeCancelEventHandler)
+            if (base.Events[EventItemChanging] is ItemChangeCancelEventHandler itemChangeCancelEventHandler)
             {
                 itemChangeCancelEventHandler(this, e);
             }
@@ -746,17 +746,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zt, value);
+                base.Events.AddHandler(EventItemChanged, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zt, value);
+                base.Events.RemoveHandler(EventItemChanged, value);
             }
         }
 
         internal void RaiseItemChanged(TimeLineItem item, ItemChange change)
         {
-            if (!yt)
+            if (!layoutLoading)
             {
                 ItemChangeEventArgs e = new ItemChangeEventArgs(item, change);
                 OnItemChanged(e);
@@ -765,7 +765,7 @@ namespace Janus.Windows.TimeLine
 
         protected virtual void OnItemChanged(ItemChangeEventArgs e)
         {
-            if (base.Events[zt] is ItemChangeEventHandler itemChangeEventHandler)
+            if (base.Events[EventItemChanged] is ItemChangeEventHandler itemChangeEventHandler)
             {
                 itemChangeEventHandler(this, e);
             }
@@ -776,17 +776,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zu, value);
+                base.Events.AddHandler(EventItemAdded, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zu, value);
+                base.Events.RemoveHandler(EventItemAdded, value);
             }
         }
 
         protected virtual void OnItemAdded(ItemEventArgs e)
         {
-            if (base.Events[zu] is ItemEventHandler itemEventHandler)
+            if (base.Events[EventItemAdded] is ItemEventHandler itemEventHandler)
             {
                 itemEventHandler(this, e);
             }
@@ -797,17 +797,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zv, value);
+                base.Events.AddHandler(EventItemRemoved, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zv, value);
+                base.Events.RemoveHandler(EventItemRemoved, value);
             }
         }
 
         internal void RaiseItemRemoved(TimeLineItem item)
         {
-            if (!yt)
+            if (!layoutLoading)
             {
                 ItemEventArgs e = new ItemEventArgs(item);
                 OnItemRemoved(e);
@@ -816,7 +816,7 @@ namespace Janus.Windows.TimeLine
 
         internal void RaiseItemAdded(TimeLineItem item)
         {
-            if (!yt)
+            if (!layoutLoading)
             {
                 ItemEventArgs e = new ItemEventArgs(item);
                 OnItemAdded(e);
@@ -825,7 +825,7 @@ namespace Janus.Windows.TimeLine
 
         protected virtual void OnItemRemoved(ItemEventArgs e)
         {
-            if (base.Events[zv] is ItemEventHandler itemEventHandler)
+            if (base.Events[EventItemRemoved] is ItemEventHandler itemEventHandler)
             {
                 itemEventHandler(this, e);
             }
@@ -836,20 +836,20 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zw, value);
+                base.Events.AddHandler(EventRemovingItem, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zw, value);
+                base.Events.RemoveHandler(EventRemovingItem, value);
             }
         }
 
         /// <summary>
-        /// While yt is set, RemovingItem is not raised and the removal is always allowed.
+        /// While layoutLoading is set, RemovingItem is not raised and the removal is always allowed.
         /// </summary>
         internal bool CanRemoveItem(TimeLineItem item)
         {
-            if (yt)
+            if (layoutLoading)
             {
                 return true;
             }
@@ -860,7 +860,7 @@ namespace Janus.Windows.TimeLine
 
         protected virtual void OnRemovingItem(ItemCancelEventArgs e)
         {
-            if (base.Events[zw] is ItemCancelEventHandler itemCancelEventHandler)
+            if (base.Events[EventRemovingItem] is ItemCancelEventHandler itemCancelEventHandler)
             {
                 itemCancelEventHandler(this, e);
             }
@@ -871,17 +871,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zx, value);
+                base.Events.AddHandler(EventLayoutLoad, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zx, value);
+                base.Events.RemoveHandler(EventLayoutLoad, value);
             }
         }
 
         protected virtual void OnLayoutLoad(EventArgs e)
         {
-            if (base.Events[zx] is EventHandler eventHandler)
+            if (base.Events[EventLayoutLoad] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -892,17 +892,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zy, value);
+                base.Events.AddHandler(EventCurrentLayoutChanged, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zy, value);
+                base.Events.RemoveHandler(EventCurrentLayoutChanged, value);
             }
         }
 
         protected virtual void OnCurrentLayoutChanged(EventArgs e)
         {
-            if (base.Events[zy] is EventHandler eventHandler)
+            if (base.Events[EventCurrentLayoutChanged] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -913,17 +913,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(zz, value);
+                base.Events.AddHandler(EventLastDateChanged, value);
             }
             remove
             {
-                base.Events.RemoveHandler(zz, value);
+                base.Events.RemoveHandler(EventLastDateChanged, value);
             }
         }
 
         protected virtual void OnLastDateChanged(EventArgs e)
         {
-            if (base.Events[zz] is EventHandler eventHandler)
+            if (base.Events[EventLastDateChanged] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -934,17 +934,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(aaa, value);
+                base.Events.AddHandler(EventFirstDateChanged, value);
             }
             remove
             {
-                base.Events.RemoveHandler(aaa, value);
+                base.Events.RemoveHandler(EventFirstDateChanged, value);
             }
         }
 
         protected virtual void OnFirstDateChanged(EventArgs e)
         {
-            if (base.Events[aaa] is EventHandler eventHandler)
+            if (base.Events[EventFirstDateChanged] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -955,17 +955,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(aab, value);
+                base.Events.AddHandler(EventCurrentLayoutChanging, value);
             }
             remove
             {
-                base.Events.RemoveHandler(aab, value);
+                base.Events.RemoveHandler(EventCurrentLayoutChanging, value);
             }
         }
 
         protected virtual void OnCurrentLayoutChanging(CancelEventArgs e)
         {
-            if (base.Events[aab] is CancelEventHandler cancelEventHandler)
+            if (base.Events[EventCurrentLayoutChanging] is CancelEventHandler cancelEventHandler)
             {
                 cancelEventHandler(this, e);
             }
@@ -976,17 +976,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(aac, value);
+                base.Events.AddHandler(EventItemEdited, value);
             }
             remove
             {
-                base.Events.RemoveHandler(aac, value);
+                base.Events.RemoveHandler(EventItemEdited, value);
             }
         }
 
         protected virtual void OnItemEdited(ItemEventArgs e)
         {
-            if (base.Events[aac] is ItemEventHandler itemEventHandler)
+            if (base.Events[EventItemEdited] is ItemEventHandler itemEventHandler)
             {
                 itemEventHandler(this, e);
             }
@@ -997,17 +997,17 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(aad, value);
+                base.Events.AddHandler(EventItemsLoaded, value);
             }
             remove
             {
-                base.Events.RemoveHandler(aad, value);
+                base.Events.RemoveHandler(EventItemsLoaded, value);
             }
         }
 
         protected virtual void OnItemsLoaded(EventArgs e)
         {
-            if (base.Events[aad] is EventHandler eventHandler)
+            if (base.Events[EventItemsLoaded] is EventHandler eventHandler)
             {
                 eventHandler(this, e);
             }
@@ -1015,43 +1015,43 @@ namespace Janus.Windows.TimeLine
 
         private void RemoveItemFromDataSource(TimeLineItem item)
         {
-            if (ze != null)
+            if (listManager != null)
             {
-                // While aag is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
+                // While handleItemDeleted is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
                 // The row is removed here instead, looked up by the list index held in ajl.
-                aag = false;
-                ze.RemoveAt(item.ajl);
-                if (aaq != null)
+                handleItemDeleted = false;
+                listManager.RemoveAt(item.ajl);
+                if (rowCache != null)
                 {
-                    RowNode row = aaq.b(item.ajl);
+                    RowNode row = rowCache.b(item.ajl);
                     if (row != null)
                     {
-                        aaq.b(row);
+                        rowCache.b(row);
                         row.apx();
-                        aai.apv();
+                        groupBuilder.apv();
                     }
                 }
-                ze.EndCurrentEdit();
+                listManager.EndCurrentEdit();
             }
             // Restored even when no list manager is set, so deletions made in the list are handled
             // again.
-            aag = true;
+            handleItemDeleted = true;
         }
 
         private void AddItemToDataSource(TimeLineItem item)
         {
-            if (ze != null)
+            if (listManager != null)
             {
-                // While aaf is false, List_ListChanged ignores the ItemAdded raised by AddNew or
+                // While handleItemAdded is false, List_ListChanged ignores the ItemAdded raised by AddNew or
                 // list.Add, so the add does not produce a second TimeLineItem. The row, if any, is
                 // added below instead.
-                aaf = false;
+                handleItemAdded = false;
                 object newObject = null;
                 bool isCustomObject = false;
-                // GetNewObject is raised only while aar is false. When no handler supplies an
+                // GetNewObject is raised only while rowsCached is false. When no handler supplies an
                 // object, the currency manager creates one with AddNew, and that object becomes
                 // Current.
-                if (!aar)
+                if (!rowsCached)
                 {
                     GetNewObjectEventArgs getNewObjectEventArgs = new GetNewObjectEventArgs();
                     OnGetNewObject(getNewObjectEventArgs);
@@ -1061,8 +1061,8 @@ namespace Janus.Windows.TimeLine
                 {
                     try
                     {
-                        ze.AddNew();
-                        newObject = ze.Current;
+                        listManager.AddNew();
+                        newObject = listManager.Current;
                     }
                     catch (Exception ex)
                     {
@@ -1075,19 +1075,19 @@ namespace Janus.Windows.TimeLine
                 }
                 DateTime startTime = item.StartTime;
                 DateTime endTime = item.EndTime;
-                a(newObject, z(), startTime, ze.Position);
-                a(newObject, A(), endTime, ze.Position);
-                a(newObject, B(), item.Text, ze.Position);
-                ze.EndCurrentEdit();
+                a(newObject, z(), startTime, listManager.Position);
+                a(newObject, A(), endTime, listManager.Position);
+                a(newObject, B(), item.Text, listManager.Position);
+                listManager.EndCurrentEdit();
                 // A supplied object is added to the list with the list events unwired and binding
                 // suspended, so neither ListChanged nor ItemChanged is handled for it.
                 if (isCustomObject)
                 {
-                    IList list = ze.List;
+                    IList list = listManager.List;
                     UnwireListEvents();
-                    ze.SuspendBinding();
+                    listManager.SuspendBinding();
                     list.Add(newObject);
-                    ze.ResumeBinding();
+                    listManager.ResumeBinding();
                     WireListEvents();
                 }
                 // The row is shown only when no filter is applied or the item passes it.
@@ -1097,83 +1097,83 @@ namespace Janus.Windows.TimeLine
                 }
             }
             // Restored even when no list manager is set.
-            aaf = true;
+            handleItemAdded = true;
         }
 
         /// <summary>
-        /// Looks the row up by ajm, not ajl. aae stays false meanwhile, so list ItemChanged events
+        /// Looks the row up by ajm, not ajl. handleItemChanged stays false meanwhile, so list ItemChanged events
         /// and Refetch are ignored until this ends.
         /// </summary>
         private void RefreshItemRow(TimeLineItem item)
         {
-            if (ze != null)
+            if (listManager != null)
             {
-                aae = false;
-                if (aaq != null)
+                handleItemChanged = false;
+                if (rowCache != null)
                 {
-                    RowNode row = aaq.a(item.ajm);
-                    if (row != null && (!row.apw() || yz.Count <= 0))
+                    RowNode row = rowCache.a(item.ajm);
+                    if (row != null && (!row.apw() || groups.Count <= 0))
                     {
                         row.apx();
-                        row.a(aai);
-                        if (yz.Count <= 0)
+                        row.a(groupBuilder);
+                        if (groups.Count <= 0)
                         {
-                            aai.a().c(row);
+                            groupBuilder.a().c(row);
                         }
                         else
                         {
-                            aai.a().d(row);
+                            groupBuilder.a().d(row);
                         }
                     }
                 }
             }
-            aae = true;
+            handleItemChanged = true;
         }
 
         /// <summary>
         /// Refreshes the row at a list index, then tests the filter again. An item that now fails
-        /// is dropped from abd; one that now passes and is missing is added to abd with a new row.
-        /// Without a filter, abd is not touched.
+        /// is dropped from items; one that now passes and is missing is added to items with a new row.
+        /// Without a filter, items is not touched.
         /// </summary>
         private void RefreshRow(int index)
         {
-            if (aaq == null)
+            if (rowCache == null)
             {
                 return;
             }
-            RowNode row = aaq.a(index);
+            RowNode row = rowCache.a(index);
             // A row is refreshed when apw() is false or when there are no groups. Without groups
             // it goes back through c, and with groups through d, as in AddItemRow.
-            if (row != null && (!row.apw() || yz.Count <= 0))
+            if (row != null && (!row.apw() || groups.Count <= 0))
             {
                 row.apx();
-                row.a(aai);
-                if (yz.Count <= 0)
+                row.a(groupBuilder);
+                if (groups.Count <= 0)
                 {
-                    aai.a().c(row);
+                    groupBuilder.a().c(row);
                 }
                 else
                 {
-                    aai.a().d(row);
+                    groupBuilder.a().d(row);
                 }
             }
             if (FilterConditionApplied != null)
             {
-                TimeLineItem timeLineItem = abe.ark(index);
+                TimeLineItem timeLineItem = layoutItems.ark(index);
                 if (timeLineItem != null)
                 {
                     if (!FilterConditionApplied.b(timeLineItem))
                     {
-                        if (abd.Contains(timeLineItem))
+                        if (items.Contains(timeLineItem))
                         {
-                            abd.d(timeLineItem);
+                            items.d(timeLineItem);
                             Q();
                             K();
                         }
                     }
-                    else if (!abd.Contains(timeLineItem))
+                    else if (!items.Contains(timeLineItem))
                     {
-                        abd.c(timeLineItem);
+                        items.c(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
@@ -1182,11 +1182,11 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Does nothing for a null item or while aae is false.
+        /// Does nothing for a null item or while handleItemChanged is false.
         /// </summary>
         public void Refetch(TimeLineItem item)
         {
-            if (item != null && aae)
+            if (item != null && handleItemChanged)
             {
                 RefreshRow(item.ajm);
                 K();
@@ -1206,8 +1206,8 @@ namespace Janus.Windows.TimeLine
         {
             if (index != -1)
             {
-                // Ignored while aae is false, as it is during RefreshItemRow.
-                if (aae)
+                // Ignored while handleItemChanged is false, as it is during RefreshItemRow.
+                if (handleItemChanged)
                 {
                     RefreshRow(index);
                     K();
@@ -1215,37 +1215,37 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                abd.a();
-                abe.a();
+                items.a();
+                layoutItems.a();
                 x();
             }
         }
 
         /// <summary>
-        /// Needs aai; without it no row is created. With groups, the row is also registered in aaq.
+        /// Needs groupBuilder; without it no row is created. With groups, the row is also registered in rowCache.
         /// </summary>
         private void AddItemRow(TimeLineItem item)
         {
-            if (aai != null)
+            if (groupBuilder != null)
             {
-                RowNode row = new RowNode(aai, RowType.Record, item, false);
-                if (yz.Count > 0)
+                RowNode row = new RowNode(groupBuilder, RowType.Record, item, false);
+                if (groups.Count > 0)
                 {
-                    aaq.a(row);
-                    aai.a().d(row);
+                    rowCache.a(row);
+                    groupBuilder.a().d(row);
                 }
                 else
                 {
-                    aai.a().c(row);
+                    groupBuilder.a().c(row);
                 }
-                aai.apv();
+                groupBuilder.apv();
             }
         }
 
         /// <summary>
         /// Keeps the items in step with an IBindingList. Three flags screen out changes the control
-        /// makes itself: aaf is cleared while AddItemToDataSource adds, aae while RefreshItemRow
-        /// runs, and aag while RemoveItemFromDataSource deletes. Other change types, such as schema
+        /// makes itself: handleItemAdded is cleared while AddItemToDataSource adds, handleItemChanged while RefreshItemRow
+        /// runs, and handleItemDeleted while RemoveItemFromDataSource deletes. Other change types, such as schema
         /// changes, are ignored.
         /// </summary>
         private void List_ListChanged(object sender, ListChangedEventArgs e)
@@ -1260,63 +1260,63 @@ namespace Janus.Windows.TimeLine
                     // NewIndex.
                     if (e.ListChangedType == ListChangedType.ItemMoved && e.OldIndex >= 0)
                     {
-                        abe.a(e.OldIndex, e.NewIndex);
-                        aai.apv();
+                        layoutItems.a(e.OldIndex, e.NewIndex);
+                        groupBuilder.apv();
                         K();
                         break;
                     }
-                    if (aaf)
+                    if (handleItemAdded)
                     {
-                        object value = ze.List[e.NewIndex];
+                        object value = listManager.List[e.NewIndex];
                         // A DataRowView still pending from AddNew is not turned into an item.
                         if (value is DataRowView && ((DataRowView)value).IsNew)
                         {
                             break;
                         }
                         TimeLineItem timeLineItem = new TimeLineItem();
-                        abe.a(timeLineItem, e.NewIndex);
+                        layoutItems.a(timeLineItem, e.NewIndex);
                         // ItemRead is raised before the filter test. Handlers therefore see every
-                        // item that is read, including those the filter then keeps out of abd and
+                        // item that is read, including those the filter then keeps out of items and
                         // out of the rows.
                         OnItemRead(new ItemEventArgs(timeLineItem));
                         if (FilterConditionApplied != null && !FilterConditionApplied.b(timeLineItem))
                         {
                             break;
                         }
-                        abd.c(timeLineItem);
+                        items.c(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
                     break;
-                // Skipped while aae is false.
+                // Skipped while handleItemChanged is false.
                 case ListChangedType.ItemChanged:
-                    if (aae)
+                    if (handleItemChanged)
                     {
                         RefreshRow(e.NewIndex);
                         K();
                     }
                     break;
                 case ListChangedType.ItemDeleted:
-                    // Skipped while aag is false, as it is during RemoveItemFromDataSource.
-                    if (aag)
+                    // Skipped while handleItemDeleted is false, as it is during RemoveItemFromDataSource.
+                    if (handleItemDeleted)
                     {
                         try
                         {
-                            // The item is read at NewIndex before abe.a(e.NewIndex) drops that
+                            // The item is read at NewIndex before layoutItems.a(e.NewIndex) drops that
                             // slot; after that, the index may belong to another item.
-                            TimeLineItem deletedItem = abe[e.NewIndex];
-                            if (aaq != null)
+                            TimeLineItem deletedItem = layoutItems[e.NewIndex];
+                            if (rowCache != null)
                             {
-                                RowNode row = aaq.b(e.NewIndex);
+                                RowNode row = rowCache.b(e.NewIndex);
                                 if (row != null)
                                 {
-                                    aaq.b(row);
+                                    rowCache.b(row);
                                     row.apx();
-                                    aai.apv();
+                                    groupBuilder.apv();
                                 }
                             }
-                            abd.d(deletedItem);
-                            abe.a(e.NewIndex);
+                            items.d(deletedItem);
+                            layoutItems.a(e.NewIndex);
                             // An index of -1 leaves the removed item with no list position. ajl is
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
                             // into the list.
@@ -1332,8 +1332,8 @@ namespace Janus.Windows.TimeLine
                     break;
                 // A reset clears both item collections and rebuilds them from the list.
                 case ListChangedType.Reset:
-                    abe.a();
-                    abd.a();
+                    layoutItems.a();
+                    items.a();
                     x();
                     Q();
                     break;
@@ -1341,14 +1341,14 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Does nothing until aaj is set. The Graphics is disposed before t() and Q() run.
+        /// Does nothing until rootRow is set. The Graphics is disposed before t() and Q() run.
         /// </summary>
         internal void RebuildRowLayout()
         {
-            if (aaj != null)
+            if (rootRow != null)
             {
                 Graphics graphics = base.CreateGraphics();
-                a(graphics, aai.a(), aaj);
+                a(graphics, groupBuilder.a(), rootRow);
                 graphics.Dispose();
                 graphics = null;
                 t();

@@ -33,7 +33,7 @@ namespace Janus.Windows.TimeLine
 		Category("Appearance")]
 		public AlphaMode DefaultAlphaMode
 		{
-			get { return abj; }
+			get { return alphaMode; }
 			set
 			{
 				if (!Enum.IsDefined(typeof(AlphaMode), value))
@@ -46,9 +46,9 @@ namespace Janus.Windows.TimeLine
 				{
 					throw new InvalidOperationException(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎᒉᓙᓛᓘᓙᓎᓛᓝᓢᒉᓌᓊᓗᒉᓗᓘᓝᒉᓋᓎᒉᓎᓖᓙᓝᓢ"));
 				}
-				if (abj != value)
+				if (alphaMode != value)
 				{
-					abj = value;
+					alphaMode = value;
 					Invalidate();
 				}
 			}
@@ -62,16 +62,16 @@ namespace Janus.Windows.TimeLine
 		Category("Appearance")]
 		public AlphaMode DefaultBackColorAlphaMode
 		{
-			get { return abk; }
+			get { return backColorAlphaMode; }
 			set
 			{
 				if (!Enum.IsDefined(typeof(AlphaMode), value))
 				{
 					throw new InvalidEnumArgumentException();
 				}
-				if (abk != value)
+				if (backColorAlphaMode != value)
 				{
-					abk = value;
+					backColorAlphaMode = value;
 					Invalidate();
 				}
 			}
@@ -85,16 +85,16 @@ namespace Janus.Windows.TimeLine
 		Category("Appearance")]
 		public AlphaMode DefaultForeColorAlphaMode
 		{
-			get { return abl; }
+			get { return foreColorAlphaMode; }
 			set
 			{
 				if (!Enum.IsDefined(typeof(AlphaMode), value))
 				{
 					throw new InvalidEnumArgumentException();
 				}
-				if (abl != value)
+				if (foreColorAlphaMode != value)
 				{
-					abl = value;
+					foreColorAlphaMode = value;
 					Invalidate();
 				}
 			}
@@ -108,16 +108,16 @@ namespace Janus.Windows.TimeLine
 		Category("Appearance")]
 		public int DefaultAlpha
 		{
-			get { return abm; }
+			get { return alphaLevel; }
 			set
 			{
 				if (value < 0 || value > 255)
 				{
 					throw new ArgumentOutOfRangeException();
 				}
-				if (abm != value)
+				if (alphaLevel != value)
 				{
-					abm = value;
+					alphaLevel = value;
 					Invalidate();
 				}
 			}
@@ -127,32 +127,32 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				if (abk == AlphaMode.Empty)
-					return abj;
-				return abk;
+				if (backColorAlphaMode == AlphaMode.Empty)
+					return alphaMode;
+				return backColorAlphaMode;
 			}
 		}
 		internal AlphaMode ResolvedForeColorAlphaMode
 		{
 			get
 			{
-				if (abl == AlphaMode.Empty)
-					return abj;
-				return abl;
+				if (foreColorAlphaMode == AlphaMode.Empty)
+					return alphaMode;
+				return foreColorAlphaMode;
 			}
 		}
 		/// <summary>
-		/// Depends only on DefaultAlphaMode: abm for UseAlpha, 0 for Transparent, otherwise 255.
+		/// Depends only on DefaultAlphaMode: alphaLevel for UseAlpha, 0 for Transparent, otherwise 255.
 		/// </summary>
 		internal int ResolvedAlpha
 		{
 			get
 			{
-				if (abj == AlphaMode.UseAlpha)
+				if (alphaMode == AlphaMode.UseAlpha)
 				{
-					return abm;
+					return alphaLevel;
 				}
-				else if (abj == AlphaMode.Transparent)
+				else if (alphaMode == AlphaMode.Transparent)
 				{
 					return 0;
 				}
@@ -171,17 +171,17 @@ namespace Janus.Windows.TimeLine
 		Category("Appearance")]
 		public float DefaultBlend
 		{
-			get { return abn; }
+			get { return blend; }
 			set
 			{
 				// The range is checked only when the value changes; 0.0 and 1.0 are both allowed.
-				if (abn != value)
+				if (blend != value)
 				{
 					if (value < 0 || value > 1.0)
 					{
 						throw new ArgumentOutOfRangeException(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), global::b.a("ᒽᓑᓎᒉᓟᓊᓕᓞᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓋᓎᓝᓠᓎᓎᓗᒉᒙᒉᓊᓗᓍᒉᒚ"));
 					}
-					abn = value;
+					blend = value;
 					Invalidate(true);
 				}
 			}
@@ -194,12 +194,12 @@ namespace Janus.Windows.TimeLine
 		Description("The color that blends with the BackColor of format styles with Blend greater than 0")]
 		public Color BlendColor
 		{
-			get { return abo; }
+			get { return blendColor; }
 			set
 			{
-				if (!abo.Equals(value))
+				if (!blendColor.Equals(value))
 				{
-					abo = value;
+					blendColor = value;
 					Invalidate(true);
 				}
 			}
@@ -219,14 +219,14 @@ namespace Janus.Windows.TimeLine
 		/// <returns><b>True</b> if <see cref="BlendColor"/> property should be serialized, otherwise <b>false</b>.</returns>
 		public bool ShouldSerializeBlendColor()
 		{
-			return !abo.Equals(SystemColors.Window);
+			return !blendColor.Equals(SystemColors.Window);
 		}
 		protected override void OnFontChanged(EventArgs e)
 		{
 			base.OnFontChanged(e);
 			// Automatic row height is the font height plus 13 px, used whenever RowHeight is not
 			// positive.
-			abp = ((int)Font.GetHeight()) + 13;
+			defaultRowHeight = ((int)Font.GetHeight()) + 13;
 			ProcessFilter();
 		}
 
@@ -239,20 +239,20 @@ namespace Janus.Windows.TimeLine
 			{
 				// Any value of 0 or less falls back to the automatic height, but only -1 counts as
 				// the default for serialization.
-				if (abq > 0)
+				if (rowHeight > 0)
 				{
-					return abq;
+					return rowHeight;
 				}
 				else
 				{
-					return abp;
+					return defaultRowHeight;
 				}
 			}
 			set
 			{
-				if (abq != value)
+				if (rowHeight != value)
 				{
-					abq = value;
+					rowHeight = value;
 					Q();
 				}
 			}
@@ -264,7 +264,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if RowHeight property should be serialized, otherwise false.</returns>
 		public bool ShouldSerializeRowHeight()
 		{
-			return !(abq == -1);
+			return !(rowHeight == -1);
 		}
 
 		/// <summary>
@@ -282,19 +282,19 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void InitializeGroups()
 		{
-			// With no groups or no data, aao becomes an empty array rather than null.
-			if (yz.Count == 0 || aai == null || aai.a() == null)
+			// With no groups or no data, groupRows becomes an empty array rather than null.
+			if (groups.Count == 0 || groupBuilder == null || groupBuilder.a() == null)
 			{
-				aao = new TimeLineGroupRow[0];
+				groupRows = new TimeLineGroupRow[0];
 				return;
 			}
 			ArrayList arrayList = new ArrayList();
-			Initialize_Groups(aai.a(), arrayList, null);
-			aao = new TimeLineGroupRow[arrayList.Count];
+			Initialize_Groups(groupBuilder.a(), arrayList, null);
+			groupRows = new TimeLineGroupRow[arrayList.Count];
 			for (int i = 0; i < arrayList.Count; i++)
 			{
 				TimeLineGroupRow timeLineRow = (TimeLineGroupRow)arrayList[i];
-				aao.SetValue(timeLineRow, i);
+				groupRows.SetValue(timeLineRow, i);
 			}
 		}
 
@@ -350,7 +350,7 @@ namespace Janus.Windows.TimeLine
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
-					abs.a(ass); 
+					tierRenderer.a(ass); 
 
 					if (schim.a() != null)
 					{
@@ -374,13 +374,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return abt;
+				return minDate;
 			}
 			set
 			{
-				if (abt != value)
+				if (minDate != value)
 				{
-					if (value > abu)
+					if (value > maxDate)
 					{
 						throw new ArgumentOutOfRangeException(global::b.a("ᒽᓑᓎᒉᒶᓒᓗᒭᓊᓝᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓕᓘᓠᓎᓛᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓑᓊᓗᒉᓝᓑᓎᒉᒶᓊᓡᒭᓊᓝᓎ"));
 					}
@@ -390,11 +390,11 @@ namespace Janus.Windows.TimeLine
 					{
 						throw new ArgumentOutOfRangeException(value.ToShortDateString() + global::b.a("ᒉᓒᓜᒉᓗᓘᓝᒉᓊᒉᓟᓊᓕᓒᓍᒉᓟᓊᓕᓞᓎᒉᓏᓘᓛᒉᒐᒶᓒᓗᒭᓊᓝᓎᒐᒗᒉᒉᒐᒶᓒᓗᒭᓊᓝᓎᒐᒉᓖᓞᓜᓝᒉᓋᓎᒉᓐᓛᓎᓊᓝᓎᓛᒉᓝᓑᓊᓗᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓘᒉᒛᒘᒚᒘᒙᒙᒙᒚ"));
 					}
-					abt = value;
+					minDate = value;
 					// FirstDate is pulled up so it never lies before the new minimum.
-					if (abt > FirstDate)
+					if (minDate > FirstDate)
 					{
-						FirstDate = abt;
+						FirstDate = minDate;
 					}
 					ProcessFilter();
 					Q();
@@ -404,7 +404,7 @@ namespace Janus.Windows.TimeLine
 
 		public bool ShouldSerializeMinDate()
 		{
-			return !abt.Equals(DateTime.MinValue.Date.AddMonths(1));
+			return !minDate.Equals(DateTime.MinValue.Date.AddMonths(1));
 		}
 
 		public void ResetMinDate()
@@ -421,13 +421,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return abu;
+				return maxDate;
 			}
 			set
 			{
-				if (abu != value)
+				if (maxDate != value)
 				{
-					if (value < abt)
+					if (value < minDate)
 					{
 						throw new ArgumentOutOfRangeException(global::b.a("ᒽᓑᓎᒉᒶᓊᓡᒭᓊᓝᓎᒉᓖᓞᓜᓝᒉᓋᓎᒉᓐᓛᓎᓊᓝᓎᓛᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓑᓊᓗᒉᓝᓑᓎᒉᒶᓒᓗᒭᓊᓝᓎ"));
 					}
@@ -437,11 +437,11 @@ namespace Janus.Windows.TimeLine
 					{
 						throw new ArgumentOutOfRangeException(value.ToShortDateString() + global::b.a("ᒉᓒᓜᒉᓗᓘᓝᒉᓊᒉᓟᓊᓕᓒᓍᒉᓟᓊᓕᓞᓎᒉᓏᓘᓛᒉᒐᒶᓊᓡᒭᓊᓝᓎᒐᒗᒉᒉᒐᒶᓊᓡᒭᓊᓝᓎᒐᒉᓖᓞᓜᓝᒉᓋᓎᒉᓕᓘᓠᓎᓛᒉᓝᓑᓊᓗᒉᓘᓛᒉᓎᓚᓞᓊᓕᒉᓝᓘᒉᒚᒛᒘᒜᒚᒘᒢᒢᒢᒡ"));
 					}
-					abu = value;
-					// When the new maximum is before yg, FirstDate moves back to it.
-					if (abu < yg)
+					maxDate = value;
+					// When the new maximum is before firstDate, FirstDate moves back to it.
+					if (maxDate < firstDate)
 					{
-						FirstDate = abu;
+						FirstDate = maxDate;
 					}
 					ProcessFilter();
 					Q();
@@ -460,7 +460,7 @@ namespace Janus.Windows.TimeLine
 		/// <returns>True if MaxDate porperty should be serialized otherwise false.</returns>
 		public bool ShouldSerializeMaxDate()
 		{
-			return !abu.Equals(DateTime.MaxValue.Date.AddYears(-1));
+			return !maxDate.Equals(DateTime.MaxValue.Date.AddYears(-1));
 		}
 
 		/// <summary>
@@ -470,14 +470,14 @@ namespace Janus.Windows.TimeLine
 		/// <param name="right">right date.</param>
 		private bool DateRangeExistsInTimeline(double left, double right)
 		{
-			// True if left lies inside [acc, acd] or the span crosses the range. With acc 10 and
-			// acd 20, a span 5..12 is true and 21..30 is false.
-			if (left >= acc && left <= acd)
+			// True if left lies inside [visibleStartPixel, visibleEndPixel] or the span crosses the range. With visibleStartPixel 10 and
+			// visibleEndPixel 20, a span 5..12 is true and 21..30 is false.
+			if (left >= visibleStartPixel && left <= visibleEndPixel)
 			{
 				return true;
 			}
 
-			if (right > acc && left < acd)
+			if (right > visibleStartPixel && left < visibleEndPixel)
 			{
 				return true;
 			}
@@ -499,13 +499,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return abx;
+				return showItemsDurationBar;
 			}
 			set
 			{
-				if (abx != value)
+				if (showItemsDurationBar != value)
 				{
-					abx = value;
+					showItemsDurationBar = value;
 					Invalidate();
 				}
 			}
@@ -521,13 +521,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aby;
+				return showLabel;
 			}
 			set
 			{
-				if (aby != value)
+				if (showLabel != value)
 				{
-					aby = value;
+					showLabel = value;
 					ProcessFilter();
 				}
 			}
@@ -543,13 +543,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return abz;
+				return maximumLabelLength;
 			}
 			set
 			{
-				if (abz != value)
+				if (maximumLabelLength != value)
 				{
-					abz = value;
+					maximumLabelLength = value;
 					ProcessFilter();
 				}
 			}
@@ -565,11 +565,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return aca;
+				return allowMultiSelect;
 			}
 			set
 			{
-				aca = value;
+				allowMultiSelect = value;
 			}
 		}
 		/// <summary>
@@ -582,18 +582,18 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return acb;
+				return minItemWidth;
 			}
 			set
 			{
-				if (acb != value)
+				if (minItemWidth != value)
 				{
 					// Values below 2 are stored as 2.
 					if (value < 2)
 					{
 						value = 2;
 					}
-					acb = value;
+					minItemWidth = value;
 					ProcessFilter();
 				}
 			}
@@ -610,21 +610,21 @@ namespace Janus.Windows.TimeLine
 		internal string GenerateItemText(TimeLineItem record)
 		{
 			string stringToUse = global::b.a("");
-			if (aal != string.Empty)
+			if (itemToolTipMember != string.Empty)
 			{
-				stringToUse = aal + global::b.a("ᒉ") ;
+				stringToUse = itemToolTipMember + global::b.a("ᒉ") ;
 			}
 			stringToUse += record.Text;
-			if (aam != string.Empty)
+			if (itemToolTipFormat != string.Empty)
 			{
-				stringToUse = stringToUse + global::b.a("ᒉ") + aam;
+				stringToUse = stringToUse + global::b.a("ᒉ") + itemToolTipFormat;
 			}
 			stringToUse = stringToUse.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
-			// The limit counts the prefix and suffix too. With abz 10, a 25-character string keeps
-			// 10 characters plus the appended marker. A negative abz turns truncation off.
-			if (abz >= 0 && stringToUse.Length > abz)
+			// The limit counts the prefix and suffix too. With maximumLabelLength 10, a 25-character string keeps
+			// 10 characters plus the appended marker. A negative maximumLabelLength turns truncation off.
+			if (maximumLabelLength >= 0 && stringToUse.Length > maximumLabelLength)
 			{
-				stringToUse = stringToUse.Remove(abz, stringToUse.Length - abz) + global::b.a("ᒗᒗᒗ");
+				stringToUse = stringToUse.Remove(maximumLabelLength, stringToUse.Length - maximumLabelLength) + global::b.a("ᒗᒗᒗ");
 			}
 			return stringToUse;
 		}
@@ -634,24 +634,24 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void Record_Collect(RowNodeCollection Rs, Graphics panel, RowInfo dt, int hr)
 		{
-			// s() runs once, on the first collection after aak is set.
-			if (aak)
+			// s() runs once, on the first collection after rowsInvalid is set.
+			if (rowsInvalid)
 			{
 				s();
-				aak = false;
+				rowsInvalid = false;
 			}
 			int W = 0;
 			JNST wUnavailable = new JNST();
-			float pixelsPerInterval = ((float)yh);
+			float pixelsPerInterval = ((float)intervalWidth);
 			StringFormat stringFormat = new StringFormat();
 			stringFormat.LineAlignment = StringAlignment.Center;
 			stringFormat.FormatFlags |= StringFormatFlags.NoWrap;
 			stringFormat.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			string stringToUse = global::b.a("");
-			TimeLineFormatStyle currentFormatStyle = new TimeLineFormatStyle(adz);
+			TimeLineFormatStyle currentFormatStyle = new TimeLineFormatStyle(itemFormatStyle);
 			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.c();
-			bool cancelPresort = ShowLastGroupAsRowHeader && yz.Count > 0;
-			int numRowsBeforeUpdate = abs.Count;
+			bool cancelPresort = ShowLastGroupAsRowHeader && groups.Count > 0;
+			int numRowsBeforeUpdate = tierRenderer.Count;
 			foreach (RowNode tmpi in Rs)
 			{
 				TimeLineItem record2 = tmpi.a();
@@ -670,7 +670,7 @@ namespace Janus.Windows.TimeLine
 					}
 					catch { }
 					double leftCoordinate = DateTimeToPixelX(MinDate, timelineItemStartTime);
-					if (aby)
+					if (showLabel)
 					{
 						stringToUse = GenerateItemText(record2);
 					}
@@ -720,7 +720,7 @@ namespace Janus.Windows.TimeLine
 						record2.d(Dn.a());
 						record2.a(leftCoordinate);
 						record2.d(Dn.a());
-						abs.a(jZw);
+						tierRenderer.a(jZw);
 					}
 				}
 			}
@@ -731,24 +731,24 @@ namespace Janus.Windows.TimeLine
 				Rectangle groupRowHeaderRectangle;
 				int count;
 				RowInfo TgroupRow1;
-				TgroupRow = abs.a(numRowsBeforeUpdate);
+				TgroupRow = tierRenderer.a(numRowsBeforeUpdate);
 
 				// Calculate the dimensions of the rectangle to draw around this
 				width = RowHeaderWidth;
 				currentRow = hr;
-				// The header is indented by ael pixels for each group level hr.
-				x = ClientRectangle.Left + this.ael * currentRow;
+				// The header is indented by groupIndent pixels for each group level hr.
+				x = ClientRectangle.Left + this.groupIndent * currentRow;
 				// Rows overlap by one shared border pixel: three rows of height 25 span 25*3 - 2 =
 				// 73 px.
-				int height = RowHeight * (abs.Count - numRowsBeforeUpdate) - (abs.Count - (numRowsBeforeUpdate + 1));
+				int height = RowHeight * (tierRenderer.Count - numRowsBeforeUpdate) - (tierRenderer.Count - (numRowsBeforeUpdate + 1));
 				groupRowHeaderRectangle = new Rectangle(x, 0, width, height);
 				TgroupRow.b(groupRowHeaderRectangle);
 
 				// Only the first row added here keeps the header rectangle. The rest get
 				// Rectangle.Empty, so the header is drawn once across them all.
-				for (count = numRowsBeforeUpdate + 1; count < abs.Count; ++count)
+				for (count = numRowsBeforeUpdate + 1; count < tierRenderer.Count; ++count)
 				{
-					TgroupRow1 = abs.a(count);
+					TgroupRow1 = tierRenderer.a(count);
 					TgroupRow1.b(Rectangle.Empty);
 				}
 			}
@@ -773,7 +773,7 @@ namespace Janus.Windows.TimeLine
 			// FixedWidth ignores text and images and always returns MinItemWidth.
 			if (GetItemSizeMode() == ItemSizeMode.FixedWidth)
 			{
-				return acb;
+				return minItemWidth;
 			}
 			float width = 0;
 
@@ -792,7 +792,7 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle matchedStyle = currentStyle;
 
 			//Finding matching styles:											
-			foreach (TimeLineFormatCondition condition in aeq)
+			foreach (TimeLineFormatCondition condition in formatConditions)
 			{
 				if (condition.Enabled && condition.a(record))
 				{
@@ -856,28 +856,28 @@ namespace Janus.Windows.TimeLine
 				case TimeLineInterval.Month:
 					// The start day is kept before the start is moved to the 1st, so partial
 					// months count from the real day. Jan 10 to Mar 25 with Count 1 gives 2 +
-					// 15/31 ≈ 2.48. This case divides by aee.Count, not BottomTier.Count.
+					// 15/31 ≈ 2.48. This case divides by bottomTier.Count, not BottomTier.Count.
 					int day = startDateTime.Day;
 					startDateTime = new DateTime(startDateTime.Year, startDateTime.Month, 1);
 					leftCoordinate = endDateTime.Year - startDateTime.Year;
-					leftCoordinate *= 12d / (double)aee.Count;
-					leftCoordinate += (double)(endDateTime.Month - startDateTime.Month) / (double)aee.Count;
+					leftCoordinate *= 12d / (double)bottomTier.Count;
+					leftCoordinate += (double)(endDateTime.Month - startDateTime.Month) / (double)bottomTier.Count;
 					int daysInCurrentMonth = DateTime.DaysInMonth(endDateTime.Year, endDateTime.Month);
 					int daysDiff2 = endDateTime.Day - day;
-					leftCoordinate += (double)daysDiff2 / (double)daysInCurrentMonth / aee.Count;
+					leftCoordinate += (double)daysDiff2 / (double)daysInCurrentMonth / bottomTier.Count;
 					break;
 				case TimeLineInterval.Week:
 					startDateTime = startDateTime.Date;
 					TimeSpan diffs = endDateTime.Date.Subtract(startDateTime.Date);
-					// acl is seconds per bottom interval times Count, so 86400/(acl/7) is 1/Count.
+					// secondsPerPixel is seconds per bottom interval times Count, so 86400/(secondsPerPixel/7) is 1/Count.
 					// 14 days with Count 1 gives 14/7 = 2 intervals.
-					leftCoordinate = diffs.TotalDays / 7 * (86400d / (acl / 7d));
-					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) / 7 * (86400d / (acl / 7d));
+					leftCoordinate = diffs.TotalDays / 7 * (86400d / (secondsPerPixel / 7d));
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) / 7 * (86400d / (secondsPerPixel / 7d));
 					break;
 				default:
 					TimeSpan days = endDateTime.Date.Subtract(startDateTime.Date);
-					leftCoordinate = days.TotalDays * (86400 / (double)acl);
-					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) * (86400 / (double)acl);
+					leftCoordinate = days.TotalDays * (86400 / (double)secondsPerPixel);
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) * (86400 / (double)secondsPerPixel);
 					break;
 			}
 			return leftCoordinate;
@@ -888,25 +888,25 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void CalculateChunks(Graphics g)
 		{
-			if (aef == TimescaleTiers.ThreeTiers)
+			if (timescaleTiers == TimescaleTiers.ThreeTiers)
 			{
 				// Hidden tiers get height 0, so the sum passed to base.a counts only visible
 				// tiers.
-				TopTier.a((int)aec.Font.GetHeight(g) + 14);
-				// aco is measured from the top tier with three tiers and from the middle tier with
+				TopTier.a((int)topTier.Font.GetHeight(g) + 14);
+				// topTierCharWidth is measured from the top tier with three tiers and from the middle tier with
 				// two. It is not set here with one tier.
-				aco = (int)g.MeasureString(global::b.a("ᓀ"), aec.Font, 0).Width;
+				topTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), topTier.Font, 0).Width;
 			}
 			else
 			{
 				TopTier.a(0);
 			}
-			if (aef != TimescaleTiers.OneTier)
+			if (timescaleTiers != TimescaleTiers.OneTier)
 			{
-				MiddleTier.a((int)aed.Font.GetHeight(g) + 14);
+				MiddleTier.a((int)middleTier.Font.GetHeight(g) + 14);
 				if (this.TimescaleTiers == TimescaleTiers.TwoTiers)
 				{
-					aco = (int)g.MeasureString(global::b.a("ᓀ"), MiddleTier.Font, 0).Width;
+					topTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), MiddleTier.Font, 0).Width;
 				}
 			}
 			else
@@ -914,13 +914,13 @@ namespace Janus.Windows.TimeLine
 				MiddleTier.a(0);
 			}
 
-			BottomTier.a((int)aee.Font.GetHeight(g) + 14);
-			acn = (int)g.MeasureString(global::b.a("ᓀ"), BottomTier.Font, 0).Width;
+			BottomTier.a((int)bottomTier.Font.GetHeight(g) + 14);
+			bottomTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), BottomTier.Font, 0).Width;
 
 			base.a(TopTier.a() +
 				MiddleTier.a() + BottomTier.a());
 
-			ack = false;
+			measuresPending = false;
 
 			if (BottomTier.c())
 			{
@@ -928,41 +928,41 @@ namespace Janus.Windows.TimeLine
 				{
 					// With Day intervals the range snaps to whole days: an End of 14:30 on the 5th
 					// becomes 00:00 on the 6th.
-					adp.Start = adp.Start.Date;
-					if (adp.End.TimeOfDay != TimeSpan.Zero)
+					selectedRange.Start = selectedRange.Start.Date;
+					if (selectedRange.End.TimeOfDay != TimeSpan.Zero)
 					{
-						adp.End = adp.End.Date.AddDays(1);
+						selectedRange.End = selectedRange.End.Date.AddDays(1);
 					}
 				}
 				a(g);
 				switch (BottomTier.Interval)
 				{
 					case TimeLineInterval.Hour:
-						acl = 3600;
+						secondsPerPixel = 3600;
 						break;
 					case TimeLineInterval.Day:
-						acl = 86400;
+						secondsPerPixel = 86400;
 						break;
 					case TimeLineInterval.Week:
-						acl = 604800;
+						secondsPerPixel = 604800;
 						break;
 					case TimeLineInterval.Second:
-						acl = 1;
+						secondsPerPixel = 1;
 						break;
 					case TimeLineInterval.Minute:
-						acl = 60;
+						secondsPerPixel = 60;
 						break;
 					case TimeLineInterval.Year:
 					case TimeLineInterval.Month:
-						FirstDate = yg.Date;
-						acl = 86400;
+						FirstDate = firstDate.Date;
+						secondsPerPixel = 86400;
 						break;
 				}
 
 				// Multiplied after the switch, so every interval's unit, including the 86400 for
 				// Year and Month, is scaled by Count.
-				acl = acl * BottomTier.Count;
-				adq = adp.End;
+				secondsPerPixel = secondsPerPixel * BottomTier.Count;
+				rangeAnchor = selectedRange.End;
 
 				ProcessFilter();
 				Q();
@@ -978,7 +978,7 @@ namespace Janus.Windows.TimeLine
 		{
 			int top = ClientRectangle.Top;
 			int left = ClientRectangle.Left;
-			if (aef == TimescaleTiers.ThreeTiers)
+			if (timescaleTiers == TimescaleTiers.ThreeTiers)
 			{
 				TopTier.a(new Rectangle(left, top, ClientRectangle.Width, TopTier.a()));
 				top += TopTier.a() + 1;
@@ -987,11 +987,11 @@ namespace Janus.Windows.TimeLine
 			{
 				TopTier.a(Rectangle.Empty);
 			}
-			if (aef != TimescaleTiers.OneTier)
+			if (timescaleTiers != TimescaleTiers.OneTier)
 			{
 				MiddleTier.a(new Rectangle(left, top, ClientRectangle.Width, MiddleTier.a()));
 				// Tiers are stacked downward with one pixel between them.
-				top += aed.a() + 1;
+				top += middleTier.a() + 1;
 			}
 			else
 			{
@@ -1009,11 +1009,11 @@ namespace Janus.Windows.TimeLine
 		{
 			base.c(true);
 			ComputeDateTierCoordinates();
-			if (aap != null && aap.Count > 0)
+			if (visibleRows != null && visibleRows.Count > 0)
 			{
 				// Rows per page also count the one shared pixel: height 300, header 60 and
 				// RowHeight 25 give 240/24 = 10 rows.
-				base.b(0, aap.Count - 1, (ClientRectangle.Height - base.h()) / (RowHeight - 1), aeo.b());
+				base.b(0, visibleRows.Count - 1, (ClientRectangle.Height - base.h()) / (RowHeight - 1), topRow.b());
 			}
 			else
 			{
@@ -1021,7 +1021,7 @@ namespace Janus.Windows.TimeLine
 			}
 			// Showing or hiding the scrollbar changes the client area, so the layout is recomputed
 			// from the start with the new state.
-			if ((ClientRectangle.Height - base.h()) / (RowHeight - 1) >= aap.Count)
+			if ((ClientRectangle.Height - base.h()) / (RowHeight - 1) >= visibleRows.Count)
 			{
 				if (base.k())
 				{
@@ -1042,11 +1042,11 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			acc = DateTimeToPixelX(abt, yg);
-			int numOfIntervals = ClientRectangle.Width / yh;
-			abr = ClientRectangle.Left;
+			visibleStartPixel = DateTimeToPixelX(minDate, firstDate);
+			int numOfIntervals = ClientRectangle.Width / intervalWidth;
+			columnWidth = ClientRectangle.Left;
 
-			DateTime upperDateMiddle = this.a(yg, BottomTier.Interval, BottomTier.Count);
+			DateTime upperDateMiddle = this.a(firstDate, BottomTier.Interval, BottomTier.Count);
 
 			switch (BottomTier.Interval)
 			{
@@ -1059,12 +1059,12 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
-					if (upperDateMiddle != yg)
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					if (upperDateMiddle != firstDate)
 					{
-						// Moves the first interval left by the part of it that yg lies past its
-						// start. With Day, yh 100 and yg at 06:00, abr drops by 25.
-						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+						// Moves the first interval left by the part of it that firstDate lies past its
+						// start. With Day, intervalWidth 100 and firstDate at 06:00, columnWidth drops by 25.
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Minute:
@@ -1074,14 +1074,14 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / yh, he);
-					if (upperDateMiddle != yg)
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					if (upperDateMiddle != firstDate)
 					{
-						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					}
 					else
 					{
-						abr -= (float)yg.TimeOfDay.Seconds / (float)acl * yh;
+						columnWidth -= (float)firstDate.TimeOfDay.Seconds / (float)secondsPerPixel * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Hour:
@@ -1091,14 +1091,14 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / yh, he);
-					if (upperDateMiddle != yg)
+					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					if (upperDateMiddle != firstDate)
 					{
-						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					}
 					else
 					{
-						abr -= (float)(yg.TimeOfDay.Minutes * 60 + yg.TimeOfDay.Seconds) / (float)acl * yh;
+						columnWidth -= (float)(firstDate.TimeOfDay.Minutes * 60 + firstDate.TimeOfDay.Seconds) / (float)secondsPerPixel * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Month:
@@ -1108,15 +1108,15 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / yh, he);
+					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
 
 					int numDaysInMonth = DateTime.DaysInMonth(FirstDate.Year, FirstDate.Month);
-					if (upperDateMiddle.Month != yg.Month || upperDateMiddle.Year != yg.Year)
+					if (upperDateMiddle.Month != firstDate.Month || upperDateMiddle.Year != firstDate.Year)
 					{
-						abr -= (((float)((yg.Year - upperDateMiddle.Year) * 12)) * yh) / (int)BottomTier.Interval;
-						abr -= ((float)(yg.Month - upperDateMiddle.Month) * yh) / aee.Count;
+						columnWidth -= (((float)((firstDate.Year - upperDateMiddle.Year) * 12)) * intervalWidth) / (int)BottomTier.Interval;
+						columnWidth -= ((float)(firstDate.Month - upperDateMiddle.Month) * intervalWidth) / bottomTier.Count;
 					}
-					abr -= (yg.Day - 1) * ((float)yh / numDaysInMonth) / BottomTier.Count;
+					columnWidth -= (firstDate.Day - 1) * ((float)intervalWidth / numDaysInMonth) / BottomTier.Count;
 					break;
 				case TimeLineInterval.Week:
 					if (he == -1)
@@ -1125,12 +1125,12 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / yh, he);
-					abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					break;
 				case TimeLineInterval.Year:
 
-					System.Globalization.DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInMonth(yg.Year, yg.Month);
+					System.Globalization.DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInMonth(firstDate.Year, firstDate.Month);
 					
 					if (he == -1)
 					{
@@ -1139,17 +1139,17 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.g(11);
 					}
 					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, he);
-					if (upperDateMiddle.Year != yg.Year)
+					if (upperDateMiddle.Year != firstDate.Year)
 					{
-						abr -= (((float)(yg.Year - upperDateMiddle.Year) * yh)) / aee.Count;
+						columnWidth -= (((float)(firstDate.Year - upperDateMiddle.Year) * intervalWidth)) / bottomTier.Count;
 					}
 					if (DateTime.IsLeapYear(FirstDate.Year))
 					{
-						abr -= (yg.DayOfYear - 1) * (yh / 366f);
+						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 366f);
 					}
 					else
 					{
-						abr -= (yg.DayOfYear - 1) * (yh / 365f);
+						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 365f);
 					}
 					break;
 				case TimeLineInterval.Day:
@@ -1159,14 +1159,14 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / yh, he);
-					if (upperDateMiddle != yg)
+					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					if (upperDateMiddle != firstDate)
 					{
-						abr -= (float)yg.Subtract(upperDateMiddle).TotalSeconds / acl * yh;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					}
 					else
 					{
-						abr -= (float)yg.TimeOfDay.TotalSeconds / acl * yh;
+						columnWidth -= (float)firstDate.TimeOfDay.TotalSeconds / secondsPerPixel * intervalWidth;
 					}
 					break;
 			}
@@ -1174,23 +1174,23 @@ namespace Janus.Windows.TimeLine
 			// Determine the last DateTime shown on the TimeLine
 			if (BottomTier.Interval == TimeLineInterval.Year)
 			{
-				a(yg.AddYears((int)((float)ClientRectangle.Width / (float)yh * BottomTier.Count) + 1));
+				a(firstDate.AddYears((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
 			}
 			else if (BottomTier.Interval == TimeLineInterval.Month)
 			{
-				a(yg.AddMonths((int)((float)ClientRectangle.Width / (float)yh * BottomTier.Count) + 1));
+				a(firstDate.AddMonths((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
 			}
 			else
 			{
-				// Ends one interval past the right edge: width 800, yh 100 and acl 3600 give
-				// 8*3600 + 3600 = 32400 s, nine hours past yg.
-				a(yg.AddSeconds((float)((float)ClientRectangle.Width / (float)yh) * acl + acl));
+				// Ends one interval past the right edge: width 800, intervalWidth 100 and secondsPerPixel 3600 give
+				// 8*3600 + 3600 = 32400 s, nine hours past firstDate.
+				a(firstDate.AddSeconds((float)((float)ClientRectangle.Width / (float)intervalWidth) * secondsPerPixel + secondsPerPixel));
 			}
 
 
 
 			// base.c is turned off only when the whole MinDate..MaxDate span is already in view.
-			if (FirstDate <= MinDate && ace >= MaxDate)
+			if (FirstDate <= MinDate && lastDate >= MaxDate)
 			{
 				base.c(false);
 			}
@@ -1199,42 +1199,42 @@ namespace Janus.Windows.TimeLine
 				base.c(true);
 			}
 
-			// acc and acd bound the visible range in intervals from MinDate;
+			// visibleStartPixel and visibleEndPixel bound the visible range in intervals from MinDate;
 			// DateRangeExistsInTimeline tests against them.
-			acd = DateTimeToPixelX(abt, ace);
+			visibleEndPixel = DateTimeToPixelX(minDate, lastDate);
 
 			H();
 
-			if (ad() != null && adk != null)
+			if (ad() != null && itemEditor != null)
 			{
-				Rectangle rectangle1 = Utilities.ToRectangle(adj.akf);
+				Rectangle rectangle1 = Utilities.ToRectangle(editingItem.akf);
 				// The editor's left edge may not enter the row header indent for its level. it and
 				// iu record whether the left or right edge was cut.
-				int num3 = ClientRectangle.Left + ael * adj.a() + 1;
+				int num3 = ClientRectangle.Left + groupIndent * editingItem.a() + 1;
 				if (rectangle1.X < num3)
 				{
 					int num4 = num3 - rectangle1.X;
-					adk.it = false;
+					itemEditor.it = false;
 					rectangle1.Width -= num4;
 					rectangle1.X = num3;
 				}
 				else
 				{
-					adk.it = true;
+					itemEditor.it = true;
 				}
 				if (rectangle1.Right > ClientRectangle.Right)
 				{
 					int num5 = rectangle1.Right - ClientRectangle.Right;
-					adk.iu = false;
+					itemEditor.iu = false;
 					rectangle1.Width -= num5;
 				}
 				else
 				{
-					adk.iu = true;
+					itemEditor.iu = true;
 				}
-				adk.Bounds = rectangle1;
+				itemEditor.Bounds = rectangle1;
 			}
-			acf = false;
+			itemsLayoutPending = false;
 		}
 
 		/// <summary>
@@ -1243,7 +1243,7 @@ namespace Janus.Windows.TimeLine
 		internal void ProcessFilter()
 		{
 			// Only flags the work; it is done on the next paint.
-			acg = true;
+			layoutsPending = true;
 			Invalidate();
 		}
 
@@ -1252,27 +1252,27 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void RebuildRows()
 		{
-			if (yw && !aey)
+			if (layoutApplied && !inInit)
 			{
 				//Clear timeline record list
-				if (abs != null)
+				if (tierRenderer != null)
 				{
-					abs.Clear();
+					tierRenderer.Clear();
 				}
 				//Reinitialize timeline records
-				if (!ach && aai != null)
+				if (!minMaxDatesPending && groupBuilder != null)
 				{
-					RowInfo jNo = new RowInfo(RowType.SourceRow, aai, (RowInfo)null);
+					RowInfo jNo = new RowInfo(RowType.SourceRow, groupBuilder, (RowInfo)null);
 					Graphics g = CreateGraphics();
-					InitializeTimelineRows(g, aai.a(), jNo);
+					InitializeTimelineRows(g, groupBuilder.a(), jNo);
 					t();
 					g.Dispose();
 					g = null;
 				}
 				//No need to process format conditions
-				acg = false;
+				layoutsPending = false;
 			}
-			acf = true;
+			itemsLayoutPending = true;
 			Invalidate();
 		}
 
@@ -1281,7 +1281,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void StopRowGeneration()
 		{
-			ach = true;
+			minMaxDatesPending = true;
 			Q();
 		}
 	}

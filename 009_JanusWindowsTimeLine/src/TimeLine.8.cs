@@ -22,9 +22,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void UpdateFieldColumn(TimeLineField field, EditType editType)
 		{
-			// Columns change only when u() holds and aas exists. A Change edit needs no column
+			// Columns change only when u() holds and bindingDataSource exists. A Change edit needs no column
 			// work.
-			if (this.u() && this.aas != null)
+			if (this.u() && this.bindingDataSource != null)
 			{
 				switch (editType)
 				{
@@ -33,10 +33,10 @@ namespace Janus.Windows.TimeLine
 					case EditType.Add:
 						// The column name is the field's DataMember. DataColumnCollection.Add
 						// throws if that name already exists, and Remove throws if it does not.
-						this.aas.Columns.Add(field.DataMember, field.Type);
+						this.bindingDataSource.Columns.Add(field.DataMember, field.Type);
 						return;
 					case EditType.Remove:
-						this.aas.Columns.Remove(field.DataMember);
+						this.bindingDataSource.Columns.Remove(field.DataMember);
 						return;
 					case EditType.Clear:
 						this.v();
@@ -52,7 +52,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void SuspendTimescaleValidation()
 		{
-			this.aci = false;
+			this.timescaleValidationOn = false;
 			this.SaveTimescales();
 		}
 
@@ -61,10 +61,10 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void ResumeTimescaleValidation()
 		{
-			// aci is set before validating, because ValidateTimescales passes everything while aci
+			// timescaleValidationOn is set before validating, because ValidateTimescales passes everything while timescaleValidationOn
 			// is false.
-			this.aci = true;
-			if (!this.ValidateTimescales(this.aef))
+			this.timescaleValidationOn = true;
+			if (!this.ValidateTimescales(this.timescaleTiers))
 			{
 				// On failure, the tiers go back to the snapshot taken by
 				// SuspendTimescaleValidation before the throw. Layout is invalidated only on
@@ -77,39 +77,39 @@ namespace Janus.Windows.TimeLine
 
 		private void SaveTimescales()
 		{
-			// aef and the three objects are saved as one set, and RestoreTimescales reads back
+			// timescaleTiers and the three objects are saved as one set, and RestoreTimescales reads back
 			// exactly this set. A new tier field needs adding to both.
-			this.acj = this.aef;
-			this.aec.asa();
-			this.aed.asa();
-			this.aee.asa();
+			this.savedTimescaleTiers = this.timescaleTiers;
+			this.topTier.asa();
+			this.middleTier.asa();
+			this.bottomTier.asa();
 		}
 
 		private void RestoreTimescales()
 		{
-			this.aef = this.acj;
-			this.aec.asb();
-			this.aed.asb();
-			this.aee.asb();
+			this.timescaleTiers = this.savedTimescaleTiers;
+			this.topTier.asb();
+			this.middleTier.asb();
+			this.bottomTier.asb();
 		}
 
 		internal void InvalidateLayout()
 		{
-			// ack requests the layout pass (b), and acf, set by InvalidateItems, requests the item
+			// measuresPending requests the layout pass (b), and itemsLayoutPending, set by InvalidateItems, requests the item
 			// pass (c).
-			this.ack = true;
+			this.measuresPending = true;
 			this.InvalidateItems();
 		}
 
 		internal bool ValidateTimescales(TimescaleTiers timescaleTiersValue)
 		{
-			// Returns true without checking while validation is suspended, when aey is set, or
+			// Returns true without checking while validation is suspended, when inInit is set, or
 			// when there are no tiers.
-			if (!this.aci)
+			if (!this.timescaleValidationOn)
 			{
 				return true;
 			}
-			if (this.aey)
+			if (this.inInit)
 			{
 				return true;
 			}
@@ -202,7 +202,7 @@ namespace Janus.Windows.TimeLine
 
 		internal void InvalidateItems()
 		{
-			this.acf = true;
+			this.itemsLayoutPending = true;
 			base.Invalidate();
 		}
 
@@ -211,15 +211,15 @@ namespace Janus.Windows.TimeLine
 			switch (editType)
 			{
 				case EditType.Add:
-					// Only adds coming from abd are checked against FilterConditionApplied and
-					// passed to abe. Adds from other sources go straight to f.
-					if (obj == this.abd)
+					// Only adds coming from items are checked against FilterConditionApplied and
+					// passed to layoutItems. Adds from other sources go straight to f.
+					if (obj == this.items)
 					{
 						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.b(timeLineItem))
 						{
-							this.abd.d(timeLineItem);
+							this.items.d(timeLineItem);
 						}
-						this.abe.c(timeLineItem);
+						this.layoutItems.c(timeLineItem);
 					}
 					this.f(timeLineItem);
 					break;
@@ -230,9 +230,9 @@ namespace Janus.Windows.TimeLine
 				}
 				case EditType.Remove:
 					this.e(timeLineItem);
-					if (obj == this.abd)
+					if (obj == this.items)
 					{
-						this.abe.d(timeLineItem);
+						this.layoutItems.d(timeLineItem);
 					}
 					this.InvalidateItems();
 					timeLineItem.ajl = -1;
@@ -270,14 +270,14 @@ namespace Janus.Windows.TimeLine
 
         private void ScrollByWheel(int msgMouseWheelDelta)
         {
-            if (this.Created && this.adj == null && !this.yf)
+            if (this.Created && this.editingItem == null && !this.calendarDropped)
             {
                 base.b(msgMouseWheelDelta);
                 if (this.hv)
                 {
-                    // h is taken from yh, so h / yh below is always 1. Each wheel event moves
+                    // h is taken from intervalWidth, so h / intervalWidth below is always 1. Each wheel event moves
                     // FirstDate by exactly one bottom-tier unit, whatever the notch count.
-                    int h = this.yh;
+                    int h = this.intervalWidth;
                     int direction = 0;
                     // A negative delta (wheel toward the user) moves later in time. A zero delta
                     // leaves direction at 0, and FirstDate does not change.
@@ -291,25 +291,25 @@ namespace Janus.Windows.TimeLine
                     }
 
                     // Years and months vary in length, so the step is the day count of the unit
-                    // holding yg: 365 or 366 for a year, 28 to 31 for a month.
+                    // holding firstDate: 365 or 366 for a year, 28 to 31 for a month.
                     if (this.BottomTier.Interval == TimeLineInterval.Year)
                     {
-                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh);
-                        scrollPositionScalingExposed *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.yg.Year);
-                        this.FirstDate = this.yg.AddDays(scrollPositionScalingExposed);
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.intervalWidth);
+                        scrollPositionScalingExposed *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.firstDate.Year);
+                        this.FirstDate = this.firstDate.AddDays(scrollPositionScalingExposed);
                     }
                     else if (this.BottomTier.Interval == TimeLineInterval.Month)
                     {
-                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh);
-                        scrollPositionScalingExposed *= System.DateTime.DaysInMonth(this.yg.Year, this.yg.Month);
-                        this.FirstDate = this.yg.AddDays(scrollPositionScalingExposed);
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.intervalWidth);
+                        scrollPositionScalingExposed *= System.DateTime.DaysInMonth(this.firstDate.Year, this.firstDate.Month);
+                        this.FirstDate = this.firstDate.AddDays(scrollPositionScalingExposed);
                     }
                     else
                     {
-                        // Other intervals step by acl seconds; for example, acl 3600 moves one
+                        // Other intervals step by secondsPerPixel seconds; for example, secondsPerPixel 3600 moves one
                         // hour.
-                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.yh * this.acl);
-                        this.FirstDate = this.yg.AddSeconds(scrollPositionScalingExposed);
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.intervalWidth * this.secondsPerPixel);
+                        this.FirstDate = this.firstDate.AddSeconds(scrollPositionScalingExposed);
                     }
 
                     // he is resynced to the horizontal bar after the date moves, so a later
@@ -343,27 +343,27 @@ namespace Janus.Windows.TimeLine
 				{
 					try
 					{
-						if (this.ach)
+						if (this.minMaxDatesPending)
 						{
 							this.r();
-                            this.ach = false;
+                            this.minMaxDatesPending = false;
 						}
-						if (this.acg)
+						if (this.layoutsPending)
 						{
 							this.L();
 						}
-						if (this.ack || this.acf)
+						if (this.measuresPending || this.itemsLayoutPending)
 						{
 							Graphics graphics = this.CreateGraphics();
 							// The layout pass runs with validation on, so a suspended validation
 							// is resumed here. If it throws, the catch below swallows it.
-							if (!this.aci)
+							if (!this.timescaleValidationOn)
 							{
 								this.ResumeTimescaleValidation();
 							}
 
 							this.b(graphics);
-							if (this.acf)
+							if (this.itemsLayoutPending)
 							{
 								this.c(graphics);
 							}
@@ -486,8 +486,8 @@ namespace Janus.Windows.TimeLine
 					switch (scrollCode)
 					{
 						// When ac() is false, codes 7, 8 and 12 put the horizontal bar back to he.
-						// Any other code puts the vertical bar back to aeo's row, or to 0 when
-						// there is no aeo.
+						// Any other code puts the vertical bar back to topRow's row, or to 0 when
+						// there is no topRow.
 						case 7:
 						case 8:
 						case 12:
@@ -498,9 +498,9 @@ namespace Janus.Windows.TimeLine
 					}
 	                int row = 0;
 
-	                if (this.aeo != null)
+	                if (this.topRow != null)
 	                {	// It could be the TimeLine non-virtaully scrollable, hence no vscrollbar to get from.
-	                    row = this.aeo.b();
+	                    row = this.topRow.b();
 	                }
 
 	                base.VScroll.f(row);
@@ -532,32 +532,32 @@ namespace Janus.Windows.TimeLine
 					return;
 				}
 
-				if (this.aeo != null)
+				if (this.topRow != null)
 				{
-					// offset is computed from the old aeo before aeo moves to the new row. Rows
+					// offset is computed from the old topRow before topRow moves to the new row. Rows
 					// are RowHeight − 1 pixels apart: going from row 10 to row 7 with RowHeight 20
 					// gives 3 × 19 = 57 pixels down.
-					int offset = (this.aeo.b() - base.VScroll.Value) * (this.RowHeight - 1);
-					// aap is indexed by row, so it needs an entry for every vertical position.
-					this.aeo = (RowInfo)this.aap[base.VScroll.Value];
-					if (this.adk != null)
+					int offset = (this.topRow.b() - base.VScroll.Value) * (this.RowHeight - 1);
+					// visibleRows is indexed by row, so it needs an entry for every vertical position.
+					this.topRow = (RowInfo)this.visibleRows[base.VScroll.Value];
+					if (this.itemEditor != null)
 					{
-						// adk moves in both branches. It is hidden only when its new top lies
+						// itemEditor moves in both branches. It is hidden only when its new top lies
 						// below the client bottom or above base.h().
-						if (this.adk.Top + offset > this.ClientRectangle.Bottom || this.adk.Top + offset < base.h())
+						if (this.itemEditor.Top + offset > this.ClientRectangle.Bottom || this.itemEditor.Top + offset < base.h())
 						{
-							this.adk.Visible = false;
-							this.adk.Top += offset;
+							this.itemEditor.Visible = false;
+							this.itemEditor.Top += offset;
 						}
 						else
 						{
-							this.adk.Top += offset;
-							this.adk.Visible = true;
+							this.itemEditor.Top += offset;
+							this.itemEditor.Visible = true;
 						}
 					}
-					if (this.abv != null)
+					if (this.paintedItems != null)
 					{
-						foreach (TimeLineItem item in this.abv)
+						foreach (TimeLineItem item in this.paintedItems)
 						{
 							// Cached item rectangles shift by the same offset, so they keep
 							// matching the rows without a new layout pass.
@@ -577,14 +577,14 @@ namespace Janus.Windows.TimeLine
 		/// <exclude/>
 		protected internal override void OnScrollFindNext(EventArgs e)
 		{
-			// The last abf entry with a group row is used. The loop stops early at one whose
+			// The last selectedItems entry with a group row is used. The loop stops early at one whose
 			// a().a().a().a() is null.
 			TimeLineGroupRow groupRow = null;
-			for (int i = this.abf.Count - 1; i >= 0; i--)
+			for (int i = this.selectedItems.Count - 1; i >= 0; i--)
 			{
-				if (this.abf[i].GroupRow != null)
+				if (this.selectedItems[i].GroupRow != null)
 				{
-					groupRow = this.abf[i].GroupRow;
+					groupRow = this.selectedItems[i].GroupRow;
 					if (groupRow.a().a().a().a() == null)
 					{
 						break;
@@ -598,7 +598,7 @@ namespace Janus.Windows.TimeLine
 			if (groupRow != null)
 			{
 				// When that chain ends in null, the node's own children are searched. Otherwise
-				// aaq is searched for entries where a(currentItem) is true.
+				// rowCache is searched for entries where a(currentItem) is true.
 				if (groupRow.a().a().a().a() == null)
 				{
 					items = groupRow.a().a().a();
@@ -606,13 +606,13 @@ namespace Janus.Windows.TimeLine
 				else
 				{
 					currentItem = groupRow.a().a();
-					items = this.aaq;
+					items = this.rowCache;
 				}
 			}
 			else
 			{
-				currentItem = this.aai;
-				items = this.aaq;
+				currentItem = this.groupBuilder;
+				items = this.rowCache;
 			}
 
 			if (items != null)
@@ -648,9 +648,9 @@ namespace Janus.Windows.TimeLine
 
 					if (isCurrentItemParent)
 					{
-						// The earliest start at or after ace is picked. On equal starts, the first
+						// The earliest start at or after lastDate is picked. On equal starts, the first
 						// one seen is kept.
-						if (this.ace <= item.a().StartTime)
+						if (this.lastDate <= item.a().StartTime)
 						{
 							if (nextItem == null || nextItem.a().StartTime > item.a().StartTime)
 							{
@@ -669,7 +669,7 @@ namespace Janus.Windows.TimeLine
 
 		/// <summary>
 		/// Walks backward and picks the latest start at or before dateVisibleFirst. Unlike
-		/// FindNextItem, there is no aai fallback, so without a search area all of aaq is searched.
+		/// FindNextItem, there is no groupBuilder fallback, so without a search area all of rowCache is searched.
 		/// </summary>
 		private void FindPreviousItem(RowInfo searchArea, System.DateTime dateVisibleFirst, int firstIndex, int lastIndex)
 		{
@@ -686,12 +686,12 @@ namespace Janus.Windows.TimeLine
 				else
 				{
 					currentItem = searchArea.a();
-					items = this.aaq;
+					items = this.rowCache;
 				}
 			}
 			else
 			{
-				items = this.aaq;
+				items = this.rowCache;
 			}
 
 			if (items != null)
@@ -742,23 +742,23 @@ namespace Janus.Windows.TimeLine
 
 				if (nextItem != null)
 				{
-					this.adn = nextItem.a();
-					this.q(this.adn);
+					this.focusedItem = nextItem.a();
+					this.q(this.focusedItem);
 					this.ScrollIntoView(nextItem);
 					// Update processes the pending paint before akf's location is read for the
 					// area lookup.
 					this.Update();
-					this.adm = this.GetAreaAt((int)this.adn.akf.Location.X, (int)this.adn.akf.Location.Y);
+					this.focusedRow = this.GetAreaAt((int)this.focusedItem.akf.Location.X, (int)this.focusedItem.akf.Location.Y);
 				}
 				else
 				{
 					// When nothing is found, the area from g() is used instead.
-					this.adn = null;
-					this.adm = this.g();
-					if (this.adm != null)
+					this.focusedItem = null;
+					this.focusedRow = this.g();
+					if (this.focusedRow != null)
 					{
-						this.b(this.adm);
-						this.ScrollIntoView(this.adm.a());
+						this.b(this.focusedRow);
+						this.ScrollIntoView(this.focusedRow.a());
 					}
 				}
 			}
@@ -779,13 +779,13 @@ namespace Janus.Windows.TimeLine
 				else
 				{
 					currentItem = searchArea.a();
-					items = this.aaq;
+					items = this.rowCache;
 				}
 			}
 			else
 			{
-				currentItem = this.aai;
-				items = this.aaq;
+				currentItem = this.groupBuilder;
+				items = this.rowCache;
 			}
 
 			if (items != null)
@@ -835,11 +835,11 @@ namespace Janus.Windows.TimeLine
 
 				if (nextItem != null)
 				{
-					this.adn = nextItem.a();
-					this.q(this.adn);
-					this.EnsureVisible(this.adn);
+					this.focusedItem = nextItem.a();
+					this.q(this.focusedItem);
+					this.EnsureVisible(this.focusedItem);
 					this.Update();
-					this.adm = this.GetAreaAt((int)this.adn.akf.Location.X, (int)this.adn.akf.Location.Y);
+					this.focusedRow = this.GetAreaAt((int)this.focusedItem.akf.Location.X, (int)this.focusedItem.akf.Location.Y);
 				}
 				else
 				{
@@ -852,12 +852,12 @@ namespace Janus.Windows.TimeLine
 					}
 					else
 					{
-						this.adn = null;
-						this.adm = this.g();
-						if (this.adm != null)
+						this.focusedItem = null;
+						this.focusedRow = this.g();
+						if (this.focusedRow != null)
 						{
-							this.b(this.adm);
-							this.ScrollIntoView(this.adm.a());
+							this.b(this.focusedRow);
+							this.ScrollIntoView(this.focusedRow.a());
 						}
 					}
 				}
@@ -878,25 +878,25 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 
-			// Rows are built first, because the search below starts from aai.
-			if (this.aai == null)
+			// Rows are built first, because the search below starts from groupBuilder.
+			if (this.groupBuilder == null)
 			{
 				this.r();
-				this.ach = false;
+				this.minMaxDatesPending = false;
 			}
 			// A pending layout is forced now with a temporary Graphics so row positions are
 			// current before scrolling. Errors are ignored.
-			if (this.ack && this.Created)
+			if (this.measuresPending && this.Created)
 			{
 				try
 				{
-					if (!this.aci)
+					if (!this.timescaleValidationOn)
 					{
 						this.ResumeTimescaleValidation();
 					}
 					Graphics g = CreateGraphics();
 					this.b(g);
-					if (this.acf)
+					if (this.itemsLayoutPending)
 					{
 						this.c(g);
 					}
@@ -909,7 +909,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			RowNode itemResult = null;
-			itemResult = this.FindItemNode(this.aai.a(), item);
+			itemResult = this.FindItemNode(this.groupBuilder.a(), item);
 			if (itemResult != null)
 			{
 				this.ScrollIntoView(itemResult);
@@ -951,15 +951,15 @@ namespace Janus.Windows.TimeLine
 		{
 			this.ac();
 			int secondsForRowSwitch = 0;
-			if (this.yz.Count > 0)
+			if (this.groups.Count > 0)
 			{
-				// The leading group columns, ael pixels each, are converted to seconds through yh
-				// and acl, plus one second. Example: 3 groups, ael 20, yh 40 and acl 3600 give 40
+				// The leading group columns, groupIndent pixels each, are converted to seconds through intervalWidth
+				// and secondsPerPixel, plus one second. Example: 3 groups, groupIndent 20, intervalWidth 40 and secondsPerPixel 3600 give 40
 				// / 40 × 3600 + 1 = 3601 seconds.
-				secondsForRowSwitch = (int)((float)(this.ael * (this.yz.Count - 1)) / (float)this.yh * this.acl) + 1;
-				if (this.zd)
+				secondsForRowSwitch = (int)((float)(this.groupIndent * (this.groups.Count - 1)) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				if (this.showLastGroupAsRowHeader)
 				{
-					secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
 				}
 			}
 
@@ -974,8 +974,8 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// If the shifted date is not above DateTime.MinValue, abt is used instead.
-				this.FirstDate = this.abt;
+				// If the shifted date is not above DateTime.MinValue, minDate is used instead.
+				this.FirstDate = this.minDate;
 			}
 		}
 
@@ -1017,19 +1017,19 @@ namespace Janus.Windows.TimeLine
 			}
 
 			int secondsForRowSwitch = 0;
-			// The offset uses the item's own group depth rather than all of yz. At depth 0, only
-			// zb counts, and only when ShowLastGroupAsRowHeader is on.
+			// The offset uses the item's own group depth rather than all of groups. At depth 0, only
+			// rowHeaderWidth counts, and only when ShowLastGroupAsRowHeader is on.
 			if (itemUtilizer.a().a() > 0)
 			{
-				secondsForRowSwitch = (int)((float)(this.ael * itemUtilizer.a().a()) / (float)this.yh * this.acl) + 1;
-				if (this.zd)
+				secondsForRowSwitch = (int)((float)(this.groupIndent * itemUtilizer.a().a()) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				if (this.showLastGroupAsRowHeader)
 				{
-					secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
 				}
 			}
-			else if (this.yz.Count > 0 && this.ShowLastGroupAsRowHeader)
+			else if (this.groups.Count > 0 && this.ShowLastGroupAsRowHeader)
 			{
-				secondsForRowSwitch += (int)((float)this.zb / (float)this.yh * this.acl) + 1;
+				secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
 			}
 			System.DateTime dateUtilizerStart = itemUtilizer.a().StartTime;
 			if (dateUtilizerStart > DateTime.MinValue)
@@ -1038,7 +1038,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				this.FirstDate = this.abt;
+				this.FirstDate = this.minDate;
 			}
 			this.o(itemUtilizer.a());
 		}
@@ -1048,11 +1048,11 @@ namespace Janus.Windows.TimeLine
 		{
 			// Find the item from where to start.
 			TimeLineGroupRow groupRow = null;
-			for (int i = this.abf.Count - 1; i >= 0; i--)
+			for (int i = this.selectedItems.Count - 1; i >= 0; i--)
 			{
-				if (this.abf[i].GroupRow != null)
+				if (this.selectedItems[i].GroupRow != null)
 				{
-					groupRow = this.abf[i].GroupRow;
+					groupRow = this.selectedItems[i].GroupRow;
 					if (groupRow.a().a().a().a() == null)
 					{
 						break;
@@ -1073,12 +1073,12 @@ namespace Janus.Windows.TimeLine
 				else
 				{
 					currentItem = groupRow.a().a();
-					items = this.aaq;
+					items = this.rowCache;
 				}
 			}
 			else
 			{
-				items = this.aaq;
+				items = this.rowCache;
 			}
 
 			if (items != null)
@@ -1111,9 +1111,9 @@ namespace Janus.Windows.TimeLine
 
 					if (isCurrentItemParent)
 					{
-						// The comparison is strict, so an item starting exactly at yg is not
+						// The comparison is strict, so an item starting exactly at firstDate is not
 						// picked. The latest earlier start wins.
-						if (this.yg > item.a().StartTime)
+						if (this.firstDate > item.a().StartTime)
 						{
 							if (nextItem == null || nextItem.a().StartTime < item.a().StartTime)
 							{
@@ -1133,7 +1133,7 @@ namespace Janus.Windows.TimeLine
 		/// <exclude/>
 		protected internal override void OnHorizontalScroll(ScrollEventType eventType)
 		{
-			// pscap is the pixel distance per factor step: a whole column (yh) for button and page
+			// pscap is the pixel distance per factor step: a whole column (intervalWidth) for button and page
 			// moves, 8 pixels for ThumbTrack. ThumbPosition and EndScroll keep factor 0 and only
 			// re-clamp.
 			int factor = 0;
@@ -1143,27 +1143,27 @@ namespace Janus.Windows.TimeLine
 			{
 				case ScrollEventType.SmallDecrement:
 					factor = -1;
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.SmallIncrement:
 					factor = 1;
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.LargeDecrement:
 					// Integer division drops any remainder, so 200 / 40 gives 5 and 230 / 40 also
 					// gives 5.
 					factor = -base.HScroll.LargeChange / base.HScroll.f();
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.LargeIncrement:
 					factor = (base.HScroll.LargeChange / base.HScroll.f());
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.ThumbPosition:
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.EndScroll:
-					pscap = this.yh;
+					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.ThumbTrack:
 					factor = base.HScroll.Value - this.he;
@@ -1173,44 +1173,44 @@ namespace Janus.Windows.TimeLine
 			if (this.BottomTier.Interval == TimeLineInterval.Year)
 			{
 				// Whole-column moves use AddYears or AddMonths, which keep calendar lengths.
-				// Partial moves go through the day count of yg's year or month. If yh divides 8,
+				// Partial moves go through the day count of firstDate's year or month. If intervalWidth divides 8,
 				// ThumbTrack also takes the whole-column path.
-				if (pscap % this.yh == 0)
+				if (pscap % this.intervalWidth == 0)
 				{
-					int resultingFactor = factor * pscap / this.yh;
-					dateScrolled = this.yg.AddYears(resultingFactor * this.BottomTier.Count);
+					int resultingFactor = factor * pscap / this.intervalWidth;
+					dateScrolled = this.firstDate.AddYears(resultingFactor * this.BottomTier.Count);
 				}
 				else
 				{
-					float resultingFactor = factor * ((float)pscap / (float)this.yh);
-					resultingFactor *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.yg.Year);
+					float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth);
+					resultingFactor *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.firstDate.Year);
 					this.he = base.HScroll.Value;
-					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
+					dateScrolled = this.firstDate.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
 			else if (this.BottomTier.Interval == TimeLineInterval.Month)
 			{
-				if (pscap % this.yh == 0)
+				if (pscap % this.intervalWidth == 0)
 				{
-					int resultingFactor = factor * pscap / this.yh;
-					dateScrolled = this.yg.AddMonths(resultingFactor * this.BottomTier.Count);
+					int resultingFactor = factor * pscap / this.intervalWidth;
+					dateScrolled = this.firstDate.AddMonths(resultingFactor * this.BottomTier.Count);
 				}
 				else
 				{
-					// Example: factor 5, pscap 8, yh 40 and a 30-day month give 5 × 0.2 × 30 = 30
+					// Example: factor 5, pscap 8, intervalWidth 40 and a 30-day month give 5 × 0.2 × 30 = 30
 					// days, times BottomTier.Count.
-					float resultingFactor = factor * ((float)pscap / (float)this.yh);
-					resultingFactor *= System.DateTime.DaysInMonth(this.yg.Year, this.yg.Month);
+					float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth);
+					resultingFactor *= System.DateTime.DaysInMonth(this.firstDate.Year, this.firstDate.Month);
 					this.he = base.HScroll.Value;
-					dateScrolled = this.yg.AddDays(resultingFactor * this.BottomTier.Count);
+					dateScrolled = this.firstDate.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
 			else
 			{
-				// Example: factor 3, pscap 8, yh 40 and acl 3600 give 2160 seconds. Ceiling rounds
+				// Example: factor 3, pscap 8, intervalWidth 40 and secondsPerPixel 3600 give 2160 seconds. Ceiling rounds
 				// partial seconds toward the later date.
-				float resultingFactor = factor * ((float)pscap / (float)this.yh * this.acl);
-				dateScrolled = this.yg.AddSeconds((int)Math.Ceiling(resultingFactor));
+				float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth * this.secondsPerPixel);
+				dateScrolled = this.firstDate.AddSeconds((int)Math.Ceiling(resultingFactor));
 				// he is resynced only when the date actually moved, so tiny drags add up until
 				// they amount to a second.
 				if (dateScrolled != this.FirstDate)
@@ -1245,14 +1245,14 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return this.acm;
+				return this.isThemed;
 			}
 			set
 			{
 				// Only a real change repaints and calls base.i().
-				if (this.acm != value)
+				if (this.isThemed != value)
 				{
-					this.acm = value;
+					this.isThemed = value;
 					base.Invalidate();
 					base.i();
 				}
@@ -1274,7 +1274,7 @@ namespace Janus.Windows.TimeLine
 			// and set it based on visual style.
 			if (this.b(ThemedArea.Border))
 			{
-				if (this.acp == null)
+				if (this.dragHelper == null)
 				{
 					// Resource names are resolved against TimeLine's namespace and are
 					// case-sensitive. Magenta pixels become transparent.
@@ -1288,9 +1288,9 @@ namespace Janus.Windows.TimeLine
 					{
 						bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
 					}
-					this.acp = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+					this.dragHelper = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 				}
-				return this.acp.a(this.a(ThemedArea.Border));
+				return this.dragHelper.a(this.a(ThemedArea.Border));
 			}
 			else
 			{
@@ -1307,13 +1307,13 @@ namespace Janus.Windows.TimeLine
 		{
 			try
 			{
-				// acp is built here and released by ReleaseThemeResources at the end of each
+				// dragHelper is built here and released by ReleaseThemeResources at the end of each
 				// completed paint, so it is rebuilt on every paint.
 				if ((this.ThemedAreas != ThemedArea.None) && JNSV.a(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003))
 				{
 					this.IsThemed = true;
 					// The strings used for GetManifestResourceStream are CaseSensitive!
-					if (this.acp == null)
+					if (this.dragHelper == null)
 					{
 						Bitmap bitmapPen = new Bitmap(typeof(TimeLine), "Office2003TimeLine.bmp");
 						Bitmap bitmapPenNoFocusRectangle = new Bitmap(typeof(TimeLine), "Office2003TimeLineNoFocusRectangle.bmp");
@@ -1325,7 +1325,7 @@ namespace Janus.Windows.TimeLine
 						{
 							bitmapPenNoFocusRectangle.MakeTransparent(Color.Magenta);
 						}
-						this.acp = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
+						this.dragHelper = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 					}
 				}
 				else
@@ -1335,9 +1335,9 @@ namespace Janus.Windows.TimeLine
 
 				// Pending work runs in this order: layout b, then r, L, s and the item pass c, all
 				// before any drawing.
-				if (this.ack)
+				if (this.measuresPending)
 				{
-					if (!this.aci)
+					if (!this.timescaleValidationOn)
 					{
 						this.ResumeTimescaleValidation();
 					}
@@ -1345,27 +1345,27 @@ namespace Janus.Windows.TimeLine
 					this.b(e.Graphics);
 				}
 
-				if (this.ach)
+				if (this.minMaxDatesPending)
 				{
 					this.r();
-					this.ach = false;
+					this.minMaxDatesPending = false;
 				}
-				if (this.acg)
+				if (this.layoutsPending)
 				{
 					this.L();
 				}
-				if (this.aak)
+				if (this.rowsInvalid)
 				{
 					this.s();
-					this.aak = false;
+					this.rowsInvalid = false;
 				}
-				if (this.acf)
+				if (this.itemsLayoutPending)
 				{
 					this.c(e.Graphics);
 				}
 
 				// Draw the background image first.
-				this.a(e.Graphics, this.ClientRectangle, this.BackgroundImage, e.ClipRectangle, this.yg, this.yh, (int)this.abr);
+				this.a(e.Graphics, this.ClientRectangle, this.BackgroundImage, e.ClipRectangle, this.firstDate, this.intervalWidth, (int)this.columnWidth);
 
 				StringFormat trimFormat = new StringFormat();
 				trimFormat.FormatFlags = trimFormat.FormatFlags | StringFormatFlags.NoWrap;
@@ -1392,7 +1392,7 @@ namespace Janus.Windows.TimeLine
 
 				if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
 				{
-					isFaded = this.aff;
+					isFaded = this.showWeekNumbers;
 					if (isFaded)
 					{
 						// The top tier is drawn unfaded when the middle tier is months, weeks or
@@ -1402,33 +1402,33 @@ namespace Janus.Windows.TimeLine
 							isFaded = false;
 						}
 					}
-					this.a(e.Graphics, this.TopTier, this.yg, this.TopTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
+					this.a(e.Graphics, this.TopTier, this.firstDate, this.TopTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
 				}
 				if (this.TimescaleTiers != TimescaleTiers.NoTier)
 				{
-					isFaded = this.aff;
+					isFaded = this.showWeekNumbers;
 					// The middle tier is unfaded when the bottom tier is weeks. Its last argument
 					// is true only in two-tier mode.
 					if (isFaded && this.BottomTier.Interval == TimeLineInterval.Week)
 					{
 						isFaded = false;
 					}
-					this.a(e.Graphics, this.MiddleTier, this.yg, this.MiddleTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.aef == TimescaleTiers.TwoTiers);
+					this.a(e.Graphics, this.MiddleTier, this.firstDate, this.MiddleTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.timescaleTiers == TimescaleTiers.TwoTiers);
 					if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
 					{
 						e.Graphics.DrawLine(SystemPens.ControlLightLight, this.MiddleTier.a().Left, this.MiddleTier.a().Top, this.MiddleTier.a().Right, this.MiddleTier.a().Top);
 					}
 				}
-				this.a(e.Graphics, this.yg, this.BottomTier.a(), this.abr, this.yh, e.ClipRectangle, this.BottomTier.b());
+				this.a(e.Graphics, this.firstDate, this.BottomTier.a(), this.columnWidth, this.intervalWidth, e.ClipRectangle, this.BottomTier.b());
 
 				clientHeaderAreaChecked.Dispose();
 				clientHeaderAreaChecked = null;
 
-				// The body is clipped to start right of the group columns. With 3 groups, ael 20
+				// The body is clipped to start right of the group columns. With 3 groups, groupIndent 20
 				// and left 0, that is 2 × 20 + 0 + 1 = 41, plus RowHeaderWidth when the last group
 				// is shown as a row header.
-				int clientLeftJumpAhead = (this.yz.Count - 1) * this.ael + client.Left + 1;
-				if (this.ShowLastGroupAsRowHeader && this.yz.Count > 0)
+				int clientLeftJumpAhead = (this.groups.Count - 1) * this.groupIndent + client.Left + 1;
+				if (this.ShowLastGroupAsRowHeader && this.groups.Count > 0)
 				{
 					clientLeftJumpAhead = clientLeftJumpAhead + this.RowHeaderWidth;
 				}
@@ -1447,7 +1447,7 @@ namespace Janus.Windows.TimeLine
 
 				// The border is drawn last so nothing covers it, and theme resources are released
 				// right after.
-				base.a(e.Graphics, base.a(), this.acp, base.j());
+				base.a(e.Graphics, base.a(), this.dragHelper, base.j());
 				this.ReleaseThemeResources();
 
 				base.OnPaint(e);
@@ -1464,34 +1464,34 @@ namespace Janus.Windows.TimeLine
 		{
 			// Fields are nulled after disposal, so the next paint or GetBorderPen call creates
 			// them again.
-			if (this.acp != null)
+			if (this.dragHelper != null)
 			{
-				this.acp.apt();
-				this.acp = null;
+				this.dragHelper.apt();
+				this.dragHelper = null;
 			}
 
-			if (this.aer != null)
+			if (this.expandedHighlightImage != null)
 			{
-				this.aer.Dispose();
-				this.aer = null;
+				this.expandedHighlightImage.Dispose();
+				this.expandedHighlightImage = null;
 			}
 
-			if (this.aet != null)
+			if (this.collapsedHighlightImage != null)
 			{
-				this.aet.Dispose();
-				this.aet = null;
+				this.collapsedHighlightImage.Dispose();
+				this.collapsedHighlightImage = null;
 			}
 
-			if (this.aes != null)
+			if (this.expandedGroupImage != null)
 			{
-				this.aes.Dispose();
-				this.aes = null;
+				this.expandedGroupImage.Dispose();
+				this.expandedGroupImage = null;
 			}
 
-			if (this.aeu != null)
+			if (this.collapsedGroupImage != null)
 			{
-				this.aeu.Dispose();
-				this.aeu = null;
+				this.collapsedGroupImage.Dispose();
+				this.collapsedGroupImage = null;
 			}
 
 			this.hs.m();
@@ -1580,12 +1580,12 @@ namespace Janus.Windows.TimeLine
 		private RowInfo GetAreaAt(int x, int y)
 		{
 			RowInfo areaResult = null;
-			if (this.aap != null)
+			if (this.visibleRows != null)
 			{
-				foreach (RowInfo area in this.aap)
+				foreach (RowInfo area in this.visibleRows)
 				{
-					// When areas overlap, the first one in aap that contains the point wins. A
-					// null aap or no hit gives null.
+					// When areas overlap, the first one in visibleRows that contains the point wins. A
+					// null visibleRows or no hit gives null.
 					if (area.a().Contains(x, y))
 					{
 						areaResult = area;
@@ -1600,9 +1600,9 @@ namespace Janus.Windows.TimeLine
 		private RowInfo GetAreaByIndex(int searchTag)
 		{
 			RowInfo areaResult = null;
-			if (this.aap != null)
+			if (this.visibleRows != null)
 			{
-				foreach (RowInfo area in this.aap)
+				foreach (RowInfo area in this.visibleRows)
 				{
 					// Returns the first area whose b() equals searchTag, or null when none does.
 					if (area.b() == searchTag)

@@ -69,7 +69,7 @@ namespace Janus.Windows.TimeLine
         private bool listChangedHooked;
         private bool suspendListChanged;
         private IBindingList bindingList;
-        internal GroupBuilder groupBuilder;
+        internal RowNode groupBuilder;
         private RowInfo rootRow;
         internal bool rowsInvalid;
         private string itemToolTipMember;
@@ -77,7 +77,7 @@ namespace Janus.Windows.TimeLine
         private ItemToolTip itemToolTip;
         private TimeLineGroupRow[] groupRows;
         private ArrayList visibleRows;
-        private RowCache rowCache;
+        private RowNodeCollection rowCache;
         private bool rowsCached;
         private System.Data.DataTable totalsTable;
         private TimeLineGroupHeaderTotalCollection groupHeaderTotals;
@@ -105,7 +105,7 @@ namespace Janus.Windows.TimeLine
         internal int rowHeight;
         private int itemHeight;
         private float columnWidth;
-        private TierRenderer tierRenderer;
+        private RowInfoCollection tierRenderer;
         private DateTime minDate;
         private DateTime maxDate;
         private ArrayList topTierCells;
@@ -128,7 +128,7 @@ namespace Janus.Windows.TimeLine
         private bool dragging;
         private int dragStartX;
         private int dragStartY;
-        internal ItemDragHelper dragHelper;
+        internal TimeLineColors dragHelper;
         private RowInfo dragTargetRow;
         private HoverTracker hoverTracker;
         private ToolTip toolTip;
@@ -207,6 +207,88 @@ namespace Janus.Windows.TimeLine
         private bool calendarFocused;
         private int focusIndex;
 
+        // Fields the other parts of the class use (declared here once; named by the properties and uses
+        // that read them).
+        private static readonly object licenseLockKey = new object();
+        private bool calendarDropped;
+        private double intervalWidth;
+        private bool forceDropOnIntervals;
+        private bool dropDownNavigator;
+        private bool layoutApplied = true;
+        private CurrencyManager listManager;
+        private bool allowExpandRowHeader;
+        private int rowHeaderWidth;
+        private bool showLastGroupAsRowHeader;
+        private bool handleItemChanged = true;
+        private bool handleItemAdded = true;
+        private bool handleItemDeleted = true;
+        private object bindingDataSource;
+        private int itemImageIndex = -1;
+        private AlphaMode backColorAlphaMode;
+        private AlphaMode foreColorAlphaMode;
+        private float blend;
+        private Color blendColor;
+        private int defaultRowHeight;
+        private ArrayList paintedItems;
+        private ArrayList paintedSelectedItems;
+        private bool showItemsDurationBar;
+        private bool showLabel;
+        private int maximumLabelLength;
+        private int minItemWidth;
+        private double visibleStartPixel;
+        private double visibleEndPixel;
+        private bool itemsLayoutPending;
+        private bool layoutsPending;
+        private bool minMaxDatesPending;
+        private bool timescaleValidationOn;
+        private TimescaleTiers savedTimescaleTiers;
+        private bool measuresPending;
+        private bool isThemed;
+        private int bottomTierCharWidth;
+        private int topTierCharWidth;
+        private bool resizingItem;
+        private TimeLineItem blinkItem;
+        private int blinkCount;
+        private bool mouseIsDown;
+        private RowInfo topRow;
+        private TimeLineFormatStyle lowerScaleTierFormatStyle;
+        private TimeLineFormatStyle upperScaleTiersFormatStyle;
+        private TimeLineFormatStyle itemsBarFormatStyle;
+        private TimeLineFormatStyle rowHeadersFormatStyle;
+        private Image expandedHighlightImage;
+        private Image collapsedHighlightImage;
+        private string yearText;
+        private string weekText;
+        private int intervalSize;
+        private bool acceptsTab;
+        private static readonly object EventSelectedItemsChanged = new object();
+        private static readonly object EventEditingItem = new object();
+        private static readonly object EventFormattingGroupRow = new object();
+        private static readonly object EventFilterApplied = new object();
+        private static readonly object EventItemRead = new object();
+        private static readonly object EventApplyingFilter = new object();
+        private static readonly object EventValidatingItemText = new object();
+        private static readonly object EventItemDropped = new object();
+        private static readonly object EventDroppingItem = new object();
+        private static readonly object EventItemDrag = new object();
+        private static readonly object EventDraggingItem = new object();
+        private static readonly object EventGetNewObject = new object();
+        private static readonly object EventAddingItem = new object();
+        private static readonly object EventItemChanging = new object();
+        private static readonly object EventItemChanged = new object();
+        private static readonly object EventItemAdded = new object();
+        private static readonly object EventItemRemoved = new object();
+        private static readonly object EventRemovingItem = new object();
+        private static readonly object EventLayoutLoad = new object();
+        private static readonly object EventCurrentLayoutChanged = new object();
+        private static readonly object EventLastDateChanged = new object();
+        private static readonly object EventFirstDateChanged = new object();
+        private static readonly object EventCurrentLayoutChanging = new object();
+        private static readonly object EventItemEdited = new object();
+        private static readonly object EventItemsLoaded = new object();
+        private static readonly object EventDropDown = new object();
+        private static readonly object EventCalendarCloseUp = new object();
+
         #endregion
 
         #region Drop-Down Calendar Instance
@@ -267,12 +349,12 @@ namespace Janus.Windows.TimeLine
                         // Validate runs. LicenseManager refuses to change a locked context, so the
                         // finally block must unlock with the same key before it restores the
                         // previous context.
-                        LicenseManager.LockContext(ya);
+                        LicenseManager.LockContext(licenseLockKey);
                         license = (TimeLineLicenseProvider.TimeLineLicense)LicenseManager.Validate(typeof(TimeLine), this);
                     }
                     finally
                     {
-                        LicenseManager.UnlockContext(ya);
+                        LicenseManager.UnlockContext(licenseLockKey);
                         LicenseManager.CurrentContext = previousContext;
                     }
                 }
@@ -938,13 +1020,13 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                // Handlers live in the shared Events list under the yd key, so the event uses no
+                // Handlers live in the shared Events list under the EventDropDown key, so the event uses no
                 // field of its own.
-                base.Events.AddHandler(yd, value);
+                base.Events.AddHandler(EventDropDown, value);
             }
             remove
             {
-                base.Events.RemoveHandler(yd, value);
+                base.Events.RemoveHandler(EventDropDown, value);
             }
         }
 
@@ -957,7 +1039,7 @@ namespace Janus.Windows.TimeLine
 
             // The handler is read into a local before the null check, so a handler removed in
             // between cannot cause a null call.
-            tHandler = base.Events[yd] as EventHandler;
+            tHandler = base.Events[EventDropDown] as EventHandler;
             if (tHandler != null)
                 tHandler(this, e);
         }
@@ -967,11 +1049,11 @@ namespace Janus.Windows.TimeLine
         {
             add
             {
-                base.Events.AddHandler(ye, value);
+                base.Events.AddHandler(EventCalendarCloseUp, value);
             }
             remove
             {
-                base.Events.RemoveHandler(ye, value);
+                base.Events.RemoveHandler(EventCalendarCloseUp, value);
             }
         }
 
@@ -980,7 +1062,7 @@ namespace Janus.Windows.TimeLine
 
             EventHandler tHandler;
 
-            tHandler = base.Events[ye] as EventHandler;
+            tHandler = base.Events[EventCalendarCloseUp] as EventHandler;
             if (tHandler != null)
             {
                 tHandler(this, e);

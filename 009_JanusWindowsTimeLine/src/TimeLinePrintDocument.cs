@@ -210,7 +210,7 @@ namespace Janus.Windows.TimeLine
             // An empty range is widened to one interval so there is something to print.
             if (StartDate == EndDate)
             {
-                EndDate = StartDate.AddSeconds((double)timeLine.acl);
+                EndDate = StartDate.AddSeconds((double)timeLine.secondsPerPixel);
             }
             // Resetting the page counter makes the first OnPrintPage paginate again.
             currentPage = 0;
@@ -607,7 +607,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                pageEndDate = from.AddSeconds(timeLine.acl * intervals);
+                pageEndDate = from.AddSeconds(timeLine.secondsPerPixel * intervals);
             }
         }
 
@@ -669,8 +669,8 @@ namespace Janus.Windows.TimeLine
             {
                 // Rounds up to whole intervals. An empty or partial range still counts as one
                 // interval, which keeps the width division below away from zero.
-                intervals = (int)(totalTicks / (timeLine.acl * 10000000L));
-                if (intervals == 0 || totalTicks % (timeLine.acl * 10000000L) != 0)
+                intervals = (int)(totalTicks / (timeLine.secondsPerPixel * 10000000L));
+                if (intervals == 0 || totalTicks % (timeLine.secondsPerPixel * 10000000L) != 0)
                 {
                     intervals++;
                 }
@@ -709,10 +709,10 @@ namespace Janus.Windows.TimeLine
                     // Converts the pixel width of the group indents into time. acl is used here as
                     // seconds per interval, and 1 is added to round up. For example, 40 px at 84
                     // px per 3600 s gives 1714 + 1 s.
-                    seconds = (int)(((float)(timeLine.GroupIndent * (timeLine.Groups.Count - 1)) / (float)intervalWidth) * timeLine.acl) + 1;
+                    seconds = (int)(((float)(timeLine.GroupIndent * (timeLine.Groups.Count - 1)) / (float)intervalWidth) * timeLine.secondsPerPixel) + 1;
                     if (timeLine.ShowLastGroupAsRowHeader)
                     {
-                        seconds += (int)(((float)timeLine.RowHeaderWidth / (float)intervalWidth) * timeLine.acl) + 1;
+                        seconds += (int)(((float)timeLine.RowHeaderWidth / (float)intervalWidth) * timeLine.secondsPerPixel) + 1;
                     }
                 }
                 // Moving the start earlier keeps the items at StartDate to the right of the indent
@@ -764,10 +764,10 @@ namespace Janus.Windows.TimeLine
         internal void BuildRows(System.Drawing.Graphics g)
         {
             rows = new Janus.Windows.TimeLine.Internal.RowInfoCollection();
-            if (timeLine.aai != null)
+            if (timeLine.groupBuilder != null)
             {
-                Janus.Windows.TimeLine.Internal.RowInfo root = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.SourceRow, timeLine.aai, (Janus.Windows.TimeLine.Internal.RowInfo)null);
-                AddGroupRows(g, timeLine.aai.a(), root);
+                Janus.Windows.TimeLine.Internal.RowInfo root = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.SourceRow, timeLine.groupBuilder, (Janus.Windows.TimeLine.Internal.RowInfo)null);
+                AddGroupRows(g, timeLine.groupBuilder.a(), root);
                 BuildPrintedRows();
             }
         }
@@ -834,7 +834,7 @@ namespace Janus.Windows.TimeLine
             // Without groups, every item sits on row 0 and the root's items are listed directly.
             if (TimeLine.Groups.Count == 0)
             {
-                foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.aai.a())
+                foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.groupBuilder.a())
                 {
                     item.a().b(0);
                     printedItems.Add(item.a().are());
@@ -901,7 +901,7 @@ namespace Janus.Windows.TimeLine
             // intervalStart is the tier boundary at or before pageStartDate. The gap between the
             // two shifts the scale left.
             intervalStart = timeLine.a(pageStartDate, TimeLine.BottomTier.Interval, TimeLine.BottomTier.Count);
-            int seconds = timeLine.acl;
+            int seconds = timeLine.secondsPerPixel;
             switch (TimeLine.BottomTier.Interval)
             {
                 case TimeLineInterval.Second:
@@ -1208,7 +1208,7 @@ namespace Janus.Windows.TimeLine
                 long ticks = pageEndDate.Subtract(pageStartDate).Ticks;
                 // A tick is 100 ns, so 10,000,000 ticks make one second. acl is multiplied to
                 // match the tick count.
-                float intervals = (float)ticks / (float)(timeLine.acl * 10000000L);
+                float intervals = (float)ticks / (float)(timeLine.secondsPerPixel * 10000000L);
                 bounds.Width = (int)(intervals * intervalWidth);
             }
             int rowCount = rowsPerPage;
@@ -1235,14 +1235,14 @@ namespace Janus.Windows.TimeLine
                 format.Trimming = StringTrimming.EllipsisCharacter;
                 // The pair of bitmaps is built only once and cached on the control. Later pages
                 // reuse it.
-                if (timeLine.R() && timeLine.acp == null)
+                if (timeLine.R() && timeLine.dragHelper == null)
                 {
                     System.Drawing.Bitmap firstBitmap = new Bitmap(typeof(TimeLine), global::b.a("ᒵᓎᓏᓝᓁᒹᒗᓋᓖᓙ"));
                     System.Drawing.Bitmap secondBitmap = new Bitmap(typeof(TimeLine), global::b.a("ᒻᓒᓐᓑᓝᓁᒹᒗᓋᓖᓙ"));
                     // Magenta serves as the transparency key for both bitmaps.
                     firstBitmap.MakeTransparent(Color.Magenta);
                     secondBitmap.MakeTransparent(Color.Magenta);
-                    timeLine.acp = new HeaderPainter(firstBitmap, secondBitmap, SystemColors.ControlText);
+                    timeLine.dragHelper = new HeaderPainter(firstBitmap, secondBitmap, SystemColors.ControlText);
                 }
                 if (grayShading)
                 {
