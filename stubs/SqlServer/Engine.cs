@@ -33,6 +33,9 @@ namespace SqlServerStub
         object identity; long rowCount; int error; string errorMessage; int tranCount;
         readonly Dictionary<string, List<ColInfo>> colCache = new Dictionary<string, List<ColInfo>>(StringComparer.OrdinalIgnoreCase);
         List<object[]> capture; // INSERT ... EXEC collects the rows here
+        class Cursor { public Stmt Decl; public List<object[]> Rows; public int Pos; }
+        readonly Dictionary<string, Cursor> cursors = new Dictionary<string, Cursor>();
+        int fetchStatus = -1;
 
         public Engine(TdsWriter output) { o = output; }
 
@@ -97,7 +100,7 @@ namespace SqlServerStub
 
         public void Reset()
         {
-            noCount = fmtOnly = browse = false; identity = null; tranCount = 0;
+            noCount = fmtOnly = browse = false; identity = null; tranCount = 0; cursors.Clear();
             Open(loginDatabase);
         }
 
@@ -229,7 +232,7 @@ namespace SqlServerStub
                 }
                 else
                 {
-                    var vals = args.Select(a => new ExecArg { Name = string.IsNullOrEmpty(a.Name) ? null : a.Name.ToLowerInvariant(), Output = a.Output }).ToList();
+                    var vals = args.Select(a => new ExecArg { Name = string.IsNullOrEmpty(a.Name) ? null : (a.Name.StartsWith("@") ? "" : "@") + a.Name.ToLowerInvariant(), Output = a.Output, Sql = "" }).ToList();
                     var given = args.Select(a => Values.ToSqlite(a.Value)).ToList();
                     object[] outs; int rc = CallProc(name, vals, given, f, out outs);
                     for (int i = 0; i < args.Count; i++)
@@ -303,7 +306,7 @@ namespace SqlServerStub
             for (int k = 0; k < pars.Count; k++)
             {
                 var pd = pars[k]; object v;
-                if (bound[k] >= 0 && (args[bound[k]].Sql != null || args[bound[k]].Name == null || values[bound[k]] != null || args[bound[k]].Output)) v = values[bound[k]];
+                if (bound[k] >= 0 && args[bound[k]].Sql != null) v = values[bound[k]]; // Sql null: DEFAULT
                 else if (pd.Sql != null) v = Eval(pd.Sql, pd.Vars, f);
                 else throw new SqlError(201, "Procedure or function '" + name + "' expects parameter '" + pd.Display + "', which was not supplied.");
                 f.Vars[pd.Name] = new Var { Type = pd.Type, Value = Values.To(pd.Type, v) };
@@ -403,6 +406,7 @@ namespace SqlServerStub
                     case "@@error_message": val = errorMessage; break;
                     case "@@trancount": val = (long)tranCount; break;
                     case "@@spid": val = 51L; break;
+                    case "@@fetch_status": val = (long)fetchStatus; break;
                     default:
                         Var x; if (!f.Vars.TryGetValue(v, out x)) throw new SqlError(137, "Must declare the scalar variable \"" + v + "\".");
                         val = x.Value; break;
@@ -534,6 +538,28 @@ namespace SqlServerStub
                     return;
                 }
                 case "exec": RunExec(s, f); return;
+                case "cursor": cursors[s.Name] = new Cursor { Decl = s }; return;
+                case "open": case "close": case "deallocate": case "fetch":
+                {
+                    Cursor c;
+                    if (!cursors.TryGetValue(s.Name, out c)) throw new SqlError(16916, "A cursor with the name '" + s.Name + "' does not exist.");
+                    if (s.Kind == "deallocate") { cursors.Remove(s.Name); return; }
+                    if (s.Kind == "close") { c.Rows = null; return; }
+                    if (s.Kind == "open")
+                    {
+                        if (c.Rows != null) throw new SqlError(16905, "The cursor is already open.");
+                        c.Rows = new List<object[]>(); c.Pos = 0;
+                        using (var cmd = Command(c.Decl.Sql, c.Decl.Vars, f))
+                        using (var rd = cmd.ExecuteReader())
+                            while (rd.Read()) { var row = new object[rd.FieldCount]; for (int i = 0; i < row.Length; i++) row[i] = rd.IsDBNull(i) ? null : rd.GetValue(i); c.Rows.Add(row); }
+                        return;
+                    }
+                    if (c.Rows == null) throw new SqlError(16917, "Cursor is not open.");
+                    if (c.Pos >= c.Rows.Count) { fetchStatus = -1; return; }
+                    var r = c.Rows[c.Pos++]; fetchStatus = 0;
+                    for (int i = 0; i < s.Assign.Count && i < r.Length; i++) SetVar(f, s.Assign[i], r[i]);
+                    return;
+                }
                 case "dynamic":
                 {
                     var sql = Values.ToText(Eval(s.Sql, s.Vars, f)) ?? "";

@@ -284,6 +284,15 @@ namespace SqlServerStub
                 case "COMMIT": case "ROLLBACK": case "SAVE":
                     p++; if (Accept("TRAN") || Accept("TRANSACTION") || Accept("WORK")) { if (Cur.K == K.Id && !Reserved.Contains(Cur.U ?? "")) p++; }
                     return new Stmt { Kind = "tran", Name = kw };
+                case "OPEN": case "CLOSE": case "DEALLOCATE":
+                    p++; Accept("GLOBAL"); return new Stmt { Kind = kw.ToLowerInvariant(), Name = Ident().ToLowerInvariant() };
+                case "FETCH":
+                {
+                    p++; if (Accept("NEXT") || Accept("PRIOR") || Accept("FIRST") || Accept("LAST")) { } Accept("FROM"); Accept("GLOBAL");
+                    var s = new Stmt { Kind = "fetch", Name = Ident().ToLowerInvariant(), Assign = new List<string>() };
+                    if (Accept("INTO")) do { if (Cur.K != K.Var) throw Err(); s.Assign.Add(Cur.S.ToLowerInvariant()); p++; } while (AcceptOp(","));
+                    return s;
+                }
                 case "GRANT": case "DENY": case "REVOKE": case "DBCC": case "CHECKPOINT": case "SETUSER": case "GO":
                     SkipToStatement(); return new Stmt { Kind = "noop" };
             }
@@ -302,7 +311,7 @@ namespace SqlServerStub
                 p++;
             }
         }
-        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE".Split(' '));
+        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE OPEN FETCH CLOSE DEALLOCATE".Split(' '));
 
         bool StartsExpr()
         {
@@ -332,6 +341,15 @@ namespace SqlServerStub
 
         Stmt Declare()
         {
+            if (Cur.K == K.Id && (Peek().U == "CURSOR" || Peek().U == "INSENSITIVE" || Peek().U == "SCROLL"))
+            {
+                // DECLARE c CURSOR [options] FOR SELECT ...: its rows are read at OPEN
+                var c = new Stmt { Kind = "cursor", Name = Ident().ToLowerInvariant() };
+                while (!Is("FOR")) { if (Cur.K == K.End) throw Err(); p++; }
+                p++; c.Sql = Query(); c.Vars = vars;
+                if (Accept("FOR")) { Expect("UPDATE"); if (Accept("OF")) { do Ident(); while (AcceptOp(",")); } }
+                return c;
+            }
             var s = new Stmt { Kind = "declare", Decls = new List<Decl>() };
             do
             {
@@ -1219,7 +1237,7 @@ namespace SqlServerStub
                 case "ROWCOUNT": Use("@@rowcount"); return "@__rowcount";
                 case "ERROR": Use("@@error"); return "@__error";
                 case "TRANCOUNT": Use("@@trancount"); return "@__trancount";
-                case "FETCH_STATUS": return "-1";
+                case "FETCH_STATUS": Use("@@fetch_status"); return "@__fetch_status";
                 case "SPID": Use("@@spid"); return "@__spid";
                 case "VERSION": type = "nvarchar"; return "'Microsoft SQL Server stand-in (SQLite ' || sqlite_version() || ')'";
                 case "SERVERNAME": case "SERVICENAME": type = "nvarchar"; return "'SQLSTUB'";

@@ -82,6 +82,7 @@ namespace SqlServerStub
             if (v is string)
             {
                 string s = ((string)v).Trim(); long l; double d;
+                if (s == "") return 0;
                 if (long.TryParse(s, NumberStyles.Integer, Inv, out l)) return l;
                 if (s.Equals("true", StringComparison.OrdinalIgnoreCase)) return 1;
                 if (s.Equals("false", StringComparison.OrdinalIgnoreCase)) return 0;
@@ -132,6 +133,7 @@ namespace SqlServerStub
             if (v is DateTime) return (DateTime)v;
             if (v is long || v is double) return new DateTime(1900, 1, 1).AddDays(ToDouble(v));
             string s = ToText(v).Trim(); DateTime d;
+            if (s == "") return new DateTime(1900, 1, 1);
             if (DateTime.TryParseExact(s, new[] { DateFormat, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd HH:mm", "yyyy-MM-dd", "yyyyMMdd", "yyyyMMdd HH:mm:ss", "yyyy-MM-ddTHH:mm:ss", "yyyy-MM-ddTHH:mm:ss.fff" }, Inv, DateTimeStyles.None, out d)) return d;
             if (DateTime.TryParse(s, Us, DateTimeStyles.None, out d)) return d;
             throw new SqlError(241, "Conversion failed when converting date and/or time from character string.");
