@@ -30,10 +30,10 @@ namespace Janus.Windows.TimeLine
         public TimeLineGroupRow[] GetGroupRows()
         {
             ArrayList list = new ArrayList();
-            if (_groups.Count > 0 && _mainGroupRow != null)
+            if (groups.Count > 0 && groupBuilder != null)
             {
                 TimeLineGroupRow groupRow = null;
-                foreach (RowNode c in _mainGroupRow.ChildRows)
+                foreach (RowNode c in groupBuilder.ChildRows)
                 {
                     if (c.Type == RowType.Group)
                     {
@@ -66,51 +66,51 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void FillData()
         {
-            this._rowHotted = null;
-            this._mainGroupRow = new RowNode(this, RowType.SourceRow, null, true);
+            this.hotRow = null;
+            this.groupBuilder = new RowNode(this, RowType.SourceRow, null, true);
             RowNode _parentRow = null;
-            foreach (TimeLineItem item in _itemsDataBound)
+            foreach (TimeLineItem item in items)
             {
-                _parentRow = new RowNode(this._mainGroupRow, RowType.Record, item, false);
+                _parentRow = new RowNode(this.groupBuilder, RowType.Record, item, false);
                 // One cached value per group, stored at the group's _index. The array length
-                // equals _groups.Count, so every _index must be below it.
-                item.CachedFieldValues = new object[_groups.Count];
-                foreach (TimeLineGroup g in _groups)
+                // equals groups.Count, so every _index must be below it.
+                item.CachedFieldValues = new object[groups.Count];
+                foreach (TimeLineGroup g in groups)
                 {
                     // GetItemFieldValue returns null on a failed lookup, so an unreadable field
                     // groups as a null value instead of throwing.
                     item.CachedFieldValues.SetValue(this.GetItemFieldValue(item, g.Field), g._index);
                 }
-                this._mainGroupRow.ChildRows.Add(_parentRow);
+                this.groupBuilder.ChildRows.Add(_parentRow);
             }
-            _g = _mainGroupRow.ChildRows;
-            if (_gs != null)
+            _g = groupBuilder.ChildRows;
+            if (tierRenderer != null)
             {
-                _gs.Clear();
+                tierRenderer.Clear();
             }
             else
             {
-                _gs = new RowInfoCollection();
+                tierRenderer = new RowInfoCollection();
             }
             // Sorting runs after all record rows are added and before formatting, which walks
             // ChildRows in their final order.
-            _mainGroupRow.ChildRows.AddSortRows();
-            this._sourceGroupRow = new RowInfo(RowType.SourceRow, _mainGroupRow, null);
+            groupBuilder.ChildRows.AddSortRows();
+            this._sourceGroupRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
             Graphics g1 = this.CreateGraphics();
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
             // is in place when FormatDataRows runs.
             this.InitializeValueLists();
-            this.FormatDataRows(g1, _mainGroupRow.ChildRows, _sourceGroupRow);
+            this.FormatDataRows(g1, groupBuilder.ChildRows, _sourceGroupRow);
             g1.Dispose();
             g1 = null;
-            // Needs _gs, which the steps above fill.
+            // Needs tierRenderer, which the steps above fill.
             this.FormatGroupRowList();
             needToInitialize = false;
 
             // The cached values are needed only while the rows are built. Outside FillData they
             // are null.
-            foreach (TimeLineItem item in _itemsDataBound)
+            foreach (TimeLineItem item in items)
             {
                 item.CachedFieldValues = null;
             }
@@ -119,7 +119,7 @@ namespace Janus.Windows.TimeLine
         {
             this.GetFormatGroupObjects();
             FormattingGroupRowEventArgs eventArgs;
-            foreach (TimeLineGroupRow row in _groupRows)
+            foreach (TimeLineGroupRow row in groupRows)
             {
                 eventArgs = new FormattingGroupRowEventArgs(row);
                 this.OnFormattingGroupRow(eventArgs);
@@ -170,8 +170,8 @@ namespace Janus.Windows.TimeLine
             this._firstDaysOfWeek = DayOfWeek.Sunday;
             this._hideSelection = HideSelection.HighlightInactive;
             this._imageSource = ImageSource.ExternalImageList;
-            this._itemsPrefix = string.Empty;
-            this._itemsSufix = string.Empty;
+            this.itemsPrefix = string.Empty;
+            this.itemsSufix = string.Empty;
             this._rangeEndDate = DateTime.MinValue.AddMonths(1);
             this._rangeStartDate = DateTime.MaxValue.AddYears(-1);
             this.MouseWheelBehavior = MouseWheelBehavior.Automatic;
@@ -181,11 +181,11 @@ namespace Janus.Windows.TimeLine
             this._externalImageList = null;
             this._themedAreasAvailable = null;
             this.storedFilters = new TimeLineStoredFilterCollection(this);
-            this._groups = new TimeLineGroupCollection(this);
-            this._filterCondition = null;
+            this.groups = new TimeLineGroupCollection(this);
+            this.filterCondition = null;
             this.storedGroupsHeadersTotalCollection = new TimeLineGroupHeaderTotalCollection(this);
             this._itemsVisible = new TimeLineItemCollection(this, false);
-            this._itemsDataBound = new TimeLineItemCollection(this, true);
+            this.items = new TimeLineItemCollection(this, true);
             this.fields = new TimeLineFieldCollection(this);
 
             this.needToFillData = true;
@@ -204,13 +204,13 @@ namespace Janus.Windows.TimeLine
         [Description("Represents the string displayed before the text of the items.")]
         public string ItemsPrefix
         {
-            get { return _itemsPrefix; }
+            get { return itemsPrefix; }
             set
             {
                 // Items are refreshed only when the text actually changes.
-                if (_itemsPrefix != value)
+                if (itemsPrefix != value)
                 {
-                    _itemsPrefix = value;
+                    itemsPrefix = value;
                     this.RefreshItems();
                 }
             }
@@ -221,13 +221,13 @@ namespace Janus.Windows.TimeLine
         [Description("Represents the string displayed after the text of the items.")]
         public string ItemsSuffix
         {
-            get { return _itemsSufix; }
+            get { return itemsSufix; }
             set
             {
                 // Items are refreshed only when the text actually changes.
-                if (_itemsSufix != value)
+                if (itemsSufix != value)
                 {
-                    _itemsSufix = value;
+                    itemsSufix = value;
                     this.RefreshItems();
                 }
             }
@@ -242,21 +242,21 @@ namespace Janus.Windows.TimeLine
         #endregion
 
         /// <summary>
-        /// Builds the rows first when they were never filled, because _gs is only populated by
-        /// FillData. If _gs is still null afterwards, nothing changes.
+        /// Builds the rows first when they were never filled, because tierRenderer is only populated by
+        /// FillData. If tierRenderer is still null afterwards, nothing changes.
         /// </summary>
         public void ExpandGroups()
         {
-            if (this._mainGroupRow == null)
+            if (this.groupBuilder == null)
             {
                 this.FillData();
                 needToFillData = false;
             }
-            if (_gs == null)
+            if (tierRenderer == null)
             {
                 return;
             }
-            foreach (RowInfo gr in _gs)
+            foreach (RowInfo gr in tierRenderer)
             {
                 if (gr.Type == RowType.Group)
                 {
@@ -268,16 +268,16 @@ namespace Janus.Windows.TimeLine
 
         public void CollapseGroups()
         {
-            if (this._mainGroupRow == null)
+            if (this.groupBuilder == null)
             {
                 this.FillData();
                 needToFillData = false;
             }
-            if (_gs == null)
+            if (tierRenderer == null)
             {
                 return;
             }
-            foreach (RowInfo gr in _gs)
+            foreach (RowInfo gr in tierRenderer)
             {
                 if (gr.Type == RowType.Group)
                 {
@@ -293,11 +293,11 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         public void CollapseGroup(TimeLineGroup group)
         {
-            if (_gs == null)
+            if (tierRenderer == null)
             {
                 return;
             }
-            foreach (RowInfo gr in _gs)
+            foreach (RowInfo gr in tierRenderer)
             {
                 if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
                 {
@@ -309,11 +309,11 @@ namespace Janus.Windows.TimeLine
 
         public void ExpandGroup(TimeLineGroup group)
         {
-            if (_gs == null)
+            if (tierRenderer == null)
             {
                 return;
             }
-            foreach (RowInfo gr in _gs)
+            foreach (RowInfo gr in tierRenderer)
             {
                 if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
                 {
@@ -325,9 +325,9 @@ namespace Janus.Windows.TimeLine
 
         private void FormatGroupRowList()
         {
-            _indexedGroupRows = new ArrayList();
-            _indexedItemRows = new ArrayList();
-            if (_gs.Count == 0)
+            indexedGroupRows = new ArrayList();
+            indexedItemRows = new ArrayList();
+            if (tierRenderer.Count == 0)
             {
                 return;
             }
@@ -338,19 +338,19 @@ namespace Janus.Windows.TimeLine
             // skipped; the next level-0 row passes (0 <= 0) and is listed.
             bool visible = true;
             int lastGroupIndex = 0;
-            foreach (RowInfo gr in _gs)
+            foreach (RowInfo gr in tierRenderer)
             {
                 if (gr.Type == RowType.Group)
                 {
                     if (visible || gr.GroupRow.Group._index <= lastGroupIndex)
                     {
-                        gr.DisplayedIndex = _indexedGroupRows.Count;
+                        gr.DisplayedIndex = indexedGroupRows.Count;
                         // With ShowLastGroupAsRowHeader, group rows of the deepest level are not
                         // listed themselves and do not change lastGroupIndex's effect on
                         // visibility, which is forced back to true so their contents show.
-                        if ((gr.GroupRow.Group._index != _groups.Count - 1) || (!this.ShowLastGroupAsRowHeader))
+                        if ((gr.GroupRow.Group._index != groups.Count - 1) || (!this.ShowLastGroupAsRowHeader))
                         {
-                            _indexedGroupRows.Add(gr);
+                            indexedGroupRows.Add(gr);
                             visible = gr.Expanded;
                         }
                         else
@@ -368,8 +368,8 @@ namespace Janus.Windows.TimeLine
                             {
                                 foreach (RowNode childRow in gr.GroupRow.ChildRows)
                                 {
-                                    childRow.JQ.DisplayedIndex = _indexedGroupRows.Count;
-                                    _indexedItemRows.Add(childRow.JQ);
+                                    childRow.JQ.DisplayedIndex = indexedGroupRows.Count;
+                                    indexedItemRows.Add(childRow.JQ);
                                 }
                             }
                         }
@@ -377,41 +377,41 @@ namespace Janus.Windows.TimeLine
                 }
                 else if (visible && gr.Type == RowType.Record)
                 {
-                    gr.DisplayedIndex = _indexedGroupRows.Count;
-                    _indexedGroupRows.Add(gr);
+                    gr.DisplayedIndex = indexedGroupRows.Count;
+                    indexedGroupRows.Add(gr);
                 }
 
             }
 
             // display all data
-            if (_groups.Count == 0)
+            if (groups.Count == 0)
             {
-                foreach (RowNode childRow in _mainGroupRow.ChildRows)
+                foreach (RowNode childRow in groupBuilder.ChildRows)
                 {
                     childRow.JQ.DisplayedIndex = 0;
-                    _indexedItemRows.Add(childRow.JQ);
+                    indexedItemRows.Add(childRow.JQ);
                 }
             }
 
             // The hot row defaults to the first listed row. It is pulled back to the last row when
             // the list has shrunk below its index. Both branches need at least one listed row.
-            if (_rowHotted == null)
+            if (hotRow == null)
             {
-                _rowHotted = (RowInfo)_indexedGroupRows[0];
+                hotRow = (RowInfo)indexedGroupRows[0];
             }
-            else if (_rowHotted.DisplayedIndex > _indexedGroupRows.Count - 1)
+            else if (hotRow.DisplayedIndex > indexedGroupRows.Count - 1)
             {
-                _rowHotted = (RowInfo)_indexedGroupRows[_indexedGroupRows.Count - 1];
+                hotRow = (RowInfo)indexedGroupRows[indexedGroupRows.Count - 1];
             }
 
             // Adjust Scroll
-            base.ComputeScrollRange(0, _indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), _rowHotted.DisplayedIndex);
+            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), hotRow.DisplayedIndex);
 
             // Rows per page is the client height below the top area divided by RowHeight - 1,
             // rounded down, so a partly visible row does not count. Example: height 400, top 40,
             // RowHeight 21 gives 360 / 20 = 18 rows, and the scroll bar hides when 18 or fewer
             // rows are listed. RowHeight must be greater than 1.
-            if (((ClientRectangle.Height - base.TopRectangle()) / (RowHeight - 1)) >= _indexedGroupRows.Count)
+            if (((ClientRectangle.Height - base.TopRectangle()) / (RowHeight - 1)) >= indexedGroupRows.Count)
             {
                 base.VisibleScrollBar(false);
             }
@@ -496,7 +496,7 @@ namespace Janus.Windows.TimeLine
         internal void InitSource()
         {
             this._itemsVisible.AddInitList();
-            this._itemsDataBound.AddInitList();
+            this.items.AddInitList();
 
             // When unbound, the binding is cleared and nothing is read.
             if (this.currencyManager == null)
@@ -549,7 +549,7 @@ namespace Janus.Windows.TimeLine
         [TypeConverter(typeof(FilterConditionConverter))]
         public IFilterCondition FilterCondition
         {
-            get { return _filterCondition; }
+            get { return filterCondition; }
             set
             {
                 // A new condition must validate against the control's levels. A stored filter must
@@ -570,38 +570,38 @@ namespace Janus.Windows.TimeLine
                     }
                 }
 
-                if (_filterCondition != value)
+                if (filterCondition != value)
                 {
                     // The old condition is detached before ApplyingFilter is raised. The else
                     // branch casts to TimeLineStoredFilter, so any other IFilterCondition type
                     // throws InvalidCastException here.
-                    if (_filterCondition != null)
+                    if (filterCondition != null)
                     {
-                        if (_filterCondition is TimeLineFilterCondition)
+                        if (filterCondition is TimeLineFilterCondition)
                         {
-                            ((TimeLineFilterCondition)_filterCondition).timeLine = null;
+                            ((TimeLineFilterCondition)filterCondition).timeLine = null;
                         }
                         else
                         {
-                            ((TimeLineStoredFilter)_filterCondition).SetAccessible(false);
+                            ((TimeLineStoredFilter)filterCondition).SetAccessible(false);
                         }
                     }
-                    // Handlers can cancel. In that case _filterCondition keeps its previous value,
+                    // Handlers can cancel. In that case filterCondition keeps its previous value,
                     // nothing is refiltered and FilterApplied is not raised.
                     CancelEventArgs e = new CancelEventArgs();
                     OnApplyingFilter(e);
                     if (!e.Cancel)
                     {
-                        _filterCondition = value;
-                        if (_filterCondition != null)
+                        filterCondition = value;
+                        if (filterCondition != null)
                         {
-                            if (_filterCondition is TimeLineFilterCondition)
+                            if (filterCondition is TimeLineFilterCondition)
                             {
-                                ((TimeLineFilterCondition)_filterCondition).timeLine = this;
+                                ((TimeLineFilterCondition)filterCondition).timeLine = this;
                             }
                             else
                             {
-                                ((TimeLineStoredFilter)_filterCondition).SetAccessible(true);
+                                ((TimeLineStoredFilter)filterCondition).SetAccessible(true);
                             }
                         }
                         // When bound and not in the middle of a data source change, items are
@@ -630,9 +630,9 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                if (_filterCondition != null)
+                if (filterCondition != null)
                 {
-                    return _filterCondition.FilterCondition;
+                    return filterCondition.FilterCondition;
                 }
                 return null;
             }
@@ -643,19 +643,19 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void Apply()
         {
-            this._itemsDataBound.AddInitList();
+            this.items.AddInitList();
             foreach (TimeLineItem item in _itemsVisible)
             {
                 if (FilterConditionApplied != null)
                 {
                     if (FilterConditionApplied.IsValid(item))
                     {
-                        _itemsDataBound.BindingAddNew(item);
+                        items.BindingAddNew(item);
                     }
                 }
                 else
                 {
-                    _itemsDataBound.BindingAddNew(item);
+                    items.BindingAddNew(item);
                 }
             }
         }
@@ -667,7 +667,7 @@ namespace Janus.Windows.TimeLine
         {
             // Goes through the FilterCondition setter, so ApplyingFilter can still cancel the
             // removal.
-            if (_filterCondition != null)
+            if (filterCondition != null)
             {
                 FilterCondition = null;
             }
@@ -868,7 +868,7 @@ namespace Janus.Windows.TimeLine
         [Browsable(false), Description("Represents the collection of the items contained in the TimeLine control")]
         public TimeLineItemCollection Items
         {
-            get { return this._itemsDataBound; }
+            get { return this.items; }
         }
 
         /// <summary>

@@ -1051,15 +1051,15 @@ namespace Janus.Windows.TimeLine
 			switch (BottomTier.Interval)
 			{
 				case TimeLineInterval.Second:
-					// he is -1 only until its first computation here; afterwards the stored value
+					// horizontalScrollValue is -1 only until its first computation here; afterwards the stored value
 					// is reused.
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = (120 + numOfIntervals / 2) * 11;
+						horizontalScrollValue = (120 + numOfIntervals / 2) * 11;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						// Moves the first interval left by the part of it that firstDate lies past its
@@ -1068,13 +1068,13 @@ namespace Janus.Windows.TimeLine
 					}
 					break;
 				case TimeLineInterval.Minute:
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = (120 + numOfIntervals / 2) * 11;
+						horizontalScrollValue = (120 + numOfIntervals / 2) * 11;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
@@ -1085,13 +1085,13 @@ namespace Janus.Windows.TimeLine
 					}
 					break;
 				case TimeLineInterval.Hour:
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = (77 + numOfIntervals / 2) * 11;
+						horizontalScrollValue = (77 + numOfIntervals / 2) * 11;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
@@ -1102,13 +1102,13 @@ namespace Janus.Windows.TimeLine
 					}
 					break;
 				case TimeLineInterval.Month:
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = 12 + numOfIntervals / 2;
+						horizontalScrollValue = 12 + numOfIntervals / 2;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 
 					int numDaysInMonth = DateTime.DaysInMonth(FirstDate.Year, FirstDate.Month);
 					if (upperDateMiddle.Month != firstDate.Month || upperDateMiddle.Year != firstDate.Year)
@@ -1119,26 +1119,26 @@ namespace Janus.Windows.TimeLine
 					columnWidth -= (firstDate.Day - 1) * ((float)intervalWidth / numDaysInMonth) / BottomTier.Count;
 					break;
 				case TimeLineInterval.Week:
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = (23 + numOfIntervals / 2) * 11;
+						horizontalScrollValue = (23 + numOfIntervals / 2) * 11;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					break;
 				case TimeLineInterval.Year:
 
 					System.Globalization.DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInMonth(firstDate.Year, firstDate.Month);
 					
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = 12 + numOfIntervals / 2;
+						horizontalScrollValue = 12 + numOfIntervals / 2;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, he);
+					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, horizontalScrollValue);
 					if (upperDateMiddle.Year != firstDate.Year)
 					{
 						columnWidth -= (((float)(firstDate.Year - upperDateMiddle.Year) * intervalWidth)) / bottomTier.Count;
@@ -1153,13 +1153,13 @@ namespace Janus.Windows.TimeLine
 					}
 					break;
 				case TimeLineInterval.Day:
-					if (he == -1)
+					if (horizontalScrollValue == -1)
 					{
-						he = (41 + numOfIntervals / 2) * 11;
+						horizontalScrollValue = (41 + numOfIntervals / 2) * 11;
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, he);
+					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;

@@ -312,10 +312,10 @@ namespace Janus.Windows.TimeLine
                         this.FirstDate = this.firstDate.AddSeconds(scrollPositionScalingExposed);
                     }
 
-                    // he is resynced to the horizontal bar after the date moves, so a later
+                    // horizontalScrollValue is resynced to the horizontal bar after the date moves, so a later
                     // ThumbTrack does not apply the same distance again.
                     base.HScroll.p();
-                    this.he = base.HScroll.Value;
+                    this.horizontalScrollValue = base.HScroll.Value;
                 }
             }
         }
@@ -445,9 +445,9 @@ namespace Janus.Windows.TimeLine
 				ScrollBarControl home = base.HScroll;
 				home.Value = home.Value + steps;
 
-				// The ThumbTrack branch of OnHorizontalScroll takes base.HScroll.Value minus he as its
-				// step count, so he is adjusted before the call.
-				this.he -= steps;
+				// The ThumbTrack branch of OnHorizontalScroll takes base.HScroll.Value minus horizontalScrollValue as its
+				// step count, so horizontalScrollValue is adjusted before the call.
+				this.horizontalScrollValue -= steps;
                 this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
 			}
         }
@@ -471,7 +471,7 @@ namespace Janus.Windows.TimeLine
 				ScrollBarControl home = base.HScroll;
 				home.Value = home.Value - steps;
 
-				this.he += steps;
+				this.horizontalScrollValue += steps;
                 this.OnHorizontalScroll(ScrollEventType.ThumbTrack);
 			}
         }
@@ -485,14 +485,14 @@ namespace Janus.Windows.TimeLine
 				{
 					switch (scrollCode)
 					{
-						// When ac() is false, codes 7, 8 and 12 put the horizontal bar back to he.
+						// When ac() is false, codes 7, 8 and 12 put the horizontal bar back to horizontalScrollValue.
 						// Any other code puts the vertical bar back to topRow's row, or to 0 when
 						// there is no topRow.
 						case 7:
 						case 8:
 						case 12:
 	                        {
-	                            base.HScroll.f(this.he);
+	                            base.HScroll.f(this.horizontalScrollValue);
 	                            return;
 	                        }
 					}
@@ -514,7 +514,7 @@ namespace Janus.Windows.TimeLine
 						case 7:
 						{
 							// At either end of the range (e() or n()), xa is moved one d() inward
-							// and o() is applied before he is resynced.
+							// and o() is applied before horizontalScrollValue is resynced.
 							if (base.HScroll.Value == base.HScroll.Minimum)
 							{
 								base.HScroll.xa = base.HScroll.Minimum + base.HScroll.LargeChange;
@@ -525,7 +525,7 @@ namespace Janus.Windows.TimeLine
 								base.HScroll.xa = base.HScroll.Maximum - base.HScroll.LargeChange;
 								base.HScroll.o();
 							}
-							this.he = base.HScroll.Value;
+							this.horizontalScrollValue = base.HScroll.Value;
 							return;
 						}
 					}
@@ -1166,7 +1166,7 @@ namespace Janus.Windows.TimeLine
 					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.ThumbTrack:
-					factor = base.HScroll.Value - this.he;
+					factor = base.HScroll.Value - this.horizontalScrollValue;
 					pscap = 8;
 					break;
 			}
@@ -1184,7 +1184,7 @@ namespace Janus.Windows.TimeLine
 				{
 					float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth);
 					resultingFactor *= DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(this.firstDate.Year);
-					this.he = base.HScroll.Value;
+					this.horizontalScrollValue = base.HScroll.Value;
 					dateScrolled = this.firstDate.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
@@ -1201,7 +1201,7 @@ namespace Janus.Windows.TimeLine
 					// days, times BottomTier.Count.
 					float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth);
 					resultingFactor *= System.DateTime.DaysInMonth(this.firstDate.Year, this.firstDate.Month);
-					this.he = base.HScroll.Value;
+					this.horizontalScrollValue = base.HScroll.Value;
 					dateScrolled = this.firstDate.AddDays(resultingFactor * this.BottomTier.Count);
 				}
 			}
@@ -1211,11 +1211,11 @@ namespace Janus.Windows.TimeLine
 				// partial seconds toward the later date.
 				float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth * this.secondsPerPixel);
 				dateScrolled = this.firstDate.AddSeconds((int)Math.Ceiling(resultingFactor));
-				// he is resynced only when the date actually moved, so tiny drags add up until
+				// horizontalScrollValue is resynced only when the date actually moved, so tiny drags add up until
 				// they amount to a second.
 				if (dateScrolled != this.FirstDate)
 				{
-					this.he = base.HScroll.Value;
+					this.horizontalScrollValue = base.HScroll.Value;
 				}
 			}
 

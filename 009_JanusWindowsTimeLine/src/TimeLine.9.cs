@@ -49,9 +49,9 @@ namespace Janus.Windows.TimeLine
                     return TimeLineArea.TimeLineItem;
                 }
 
-                if (this.m_rows != null)
+                if (this.visibleRows != null)
                 {
-                    foreach (RowInfo row in this.m_rows)
+                    foreach (RowInfo row in this.visibleRows)
                     {
                         if (row.Bounds.Contains(x, y))
                         {
@@ -178,12 +178,12 @@ namespace Janus.Windows.TimeLine
 				MovePrevious(item);
 				return;
 			}
-			// Without groups, the row is looked up at item.Index in m_rows.
+			// Without groups, the row is looked up at item.Index in visibleRows.
 			if (this.Groups.Count == 0)
-				SelectPreviousRow((RowInfo)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectPreviousRow((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
-				foreach (RowInfo row in this.m_rows)
+				foreach (RowInfo row in this.visibleRows)
 				{
 					// Walks from the group row one level above the item, so the move stays inside
 					// that group.
@@ -193,10 +193,10 @@ namespace Janus.Windows.TimeLine
 				
 			}
 			InitScrollEvent(FocusZone.Items);
-			if (this.m_currentItem != null)
+			if (this.focusedItem != null)
 			{
-				EnsureVisible(this.m_currentItem);
-				EnsureFirstDateVisible(this.m_currentItem);
+				EnsureVisible(this.focusedItem);
+				EnsureFirstDateVisible(this.focusedItem);
 			}
 		}
 		
@@ -238,20 +238,20 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 			if (this.Groups.Count == 0)
-				SelectNextRow((RowInfo)this.m_rows[item.Index], item.StartTime, item.Level, item.Index);
+				SelectNextRow((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
-				foreach (RowInfo row in this.m_rows)
+				foreach (RowInfo row in this.visibleRows)
 				{
 					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
 						this.SelectNextRow(row, item.StartTime, item.Level, item.Index);
 				}
 			}
 			InitScrollEvent(FocusZone.Items);
-			if (this.m_currentItem != null)
+			if (this.focusedItem != null)
 			{
-				EnsureVisible(this.m_currentItem);
-				EnsureFirstDateVisible(this.m_currentItem);
+				EnsureVisible(this.focusedItem);
+				EnsureFirstDateVisible(this.focusedItem);
 			}
 		}
 		
@@ -259,19 +259,19 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectNextRow((RowInfo)m_rows[item.Index], item.StartTime, item.Level, item.Index);
-				// Reads back m_currentItem after SelectNextRow, so the result is whatever that
+				SelectNextRow((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				// Reads back focusedItem after SelectNextRow, so the result is whatever that
 				// call leaves there.
-				return this.m_currentItem;
+				return this.focusedItem;
 			}
-			foreach (RowInfo row in this.m_rows)
+			foreach (RowInfo row in this.visibleRows)
 			{
 				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
 				{
 					if (row.GroupIndex == item.GroupIndex)
 					{
 						SelectNextRow(row, item.StartTime, item.Level, item.Index);
-						return this.m_currentItem;
+						return this.focusedItem;
 					}
 				}
 			}
@@ -282,17 +282,17 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectPreviousRow((RowInfo)m_rows[item.Index], item.StartTime, item.Level, item.Index);
-				return this.m_currentItem;
+				SelectPreviousRow((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				return this.focusedItem;
 			}
-			foreach (RowInfo row in this.m_rows)
+			foreach (RowInfo row in this.visibleRows)
 			{
 				if ((row.RowType == RowType.Group) || (row.RowType == RowType.Record))
 				{
 					if (row.GroupIndex == item.GroupIndex)
 					{
 						SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
-						return this.m_currentItem;
+						return this.focusedItem;
 					}
 				}
 			}
@@ -360,25 +360,25 @@ namespace Janus.Windows.TimeLine
 		#region M & P
 		private RowInfo HotRow
 		{ 
-			get { return m_hotRow; } 
+			get { return hotRow; } 
 			set 
 			{ 
-				if (m_hotRow != value)
+				if (hotRow != value)
 				{
-					if (m_hotRow != null)
+					if (hotRow != null)
                     {
-						m_hotRow.RowIsHot = false;
+						hotRow.RowIsHot = false;
                         // Only the expand box is repainted, and only when themed group rows are
                         // drawn.
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(m_hotRow.ExpandFishbowl);
+                            this.Invalidate(hotRow.ExpandFishbowl);
                     }
-					m_hotRow = value;
-					if (m_hotRow != null)
+					hotRow = value;
+					if (hotRow != null)
                     {
-						m_hotRow.RowIsHot = true;
+						hotRow.RowIsHot = true;
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(m_hotRow.ExpandFishbowl);
+                            this.Invalidate(hotRow.ExpandFishbowl);
                     }
 				}
 			} 
@@ -386,13 +386,13 @@ namespace Janus.Windows.TimeLine
 
 		private TimeLineItem HotItem
 		{
-			get { return m_hotItem; }
+			get { return hoverItem; }
 			set
 			{
-				if (m_hotItem != value)
+				if (hoverItem != value)
 				{
 					// The old item's tooltip is torn down before the new one is considered.
-					if (m_hotItem != null)
+					if (hoverItem != null)
 					{
 						if (this.StandardToolTip != null)
 						{
@@ -405,26 +405,26 @@ namespace Janus.Windows.TimeLine
 							this.myToolTip = null;
 						}
 					}
-					m_hotItem = value;
-					if (m_hotItem != null)
+					hoverItem = value;
+					if (hoverItem != null)
 					{
 						string tooltext = "";
-						switch (m_itemToolTip)
+						switch (itemToolTip)
 						{
 							case ItemToolTip.UseToolTipText:
-								tooltext = m_hotItem.ToolTipText;
+								tooltext = hoverItem.ToolTipText;
 								break;
 							case ItemToolTip.UseItemText:
-								tooltext = m_hotItem.Text;
+								tooltext = hoverItem.Text;
 								break;
 							case ItemToolTip.UseToolTipMember:
-								tooltext = GetToolTipMemberText(m_hotItem);
+								tooltext = GetToolTipMemberText(hoverItem);
 								break;
 						}
 						// An empty text shows nothing. This includes ItemToolTip values not listed
 						// in the switch.
 						if (tooltext.Length > 0)
-							ShowToolTip(m_hotItem, tooltext);
+							ShowToolTip(hoverItem, tooltext);
 					}
 				}
 			}
@@ -436,12 +436,12 @@ namespace Janus.Windows.TimeLine
 		 Description("Indicates the hour time format for the TimeLine")]
 		public TimeFormat TimeFormat
 		{
-			get { return m_HourFormat; }
+			get { return timeFormat; }
 			set
 			{
-				if (m_HourFormat != value)
+				if (timeFormat != value)
 				{
-					m_HourFormat = value;
+					timeFormat = value;
 					Invalidate();
 				}			
 			}
@@ -451,15 +451,15 @@ namespace Janus.Windows.TimeLine
 		[Browsable(false)]
 		public WorkingHoursSchema WorkingHourSchema
 		{
-			get { return m_workingHourSchema; }
+			get { return workingHoursSchema; }
 		}
 
 		[DefaultValue(5000),
 		 Description("Determines the length of time the tooltip remains visible if the pointer is stationary inside the tooltip region")]
 		public int ToolTipDelay
 		{
-			get { return m_ToolTipDelay; }
-			set { m_ToolTipDelay = value; }
+			get { return toolTipDelay; }
+			set { toolTipDelay = value; }
 		}
 
 		private void ShowToolTip(TimeLineItem item, string tooltext)
@@ -482,7 +482,7 @@ namespace Janus.Windows.TimeLine
 						{
 							this.myToolTip = new ThemedToolTip();
 						}
-						this.myToolTip.ToolTipDelay = m_ToolTipDelay;
+						this.myToolTip.ToolTipDelay = toolTipDelay;
 						this.myToolTip.ToolTipMousePos = new Size(0, 0);
 																												
 						this.myToolTip.Font = this.Font;
@@ -492,7 +492,7 @@ namespace Janus.Windows.TimeLine
 				else if (this.StandardToolTip == null)
 				{
 					this.StandardToolTip = new ToolTip();
-					this.StandardToolTip.AutoPopDelay = m_ToolTipDelay;
+					this.StandardToolTip.AutoPopDelay = toolTipDelay;
 					this.StandardToolTip.ShowAlways = true;
 					this.StandardToolTip.SetToolTip(this,tooltext);
 				}
@@ -602,8 +602,8 @@ namespace Janus.Windows.TimeLine
 			// size gives an 8×8 box.
 			Size size = SystemInformation.DragSize;
 			Rectangle dragBox =
-				new Rectangle(this.m_StartPoint.X - size.Width,
-				this.m_StartPoint.Y - size.Height,
+				new Rectangle(this.mouseDownLocation.X - size.Width,
+				this.mouseDownLocation.Y - size.Height,
 				size.Width * 2,
 				size.Height * 2);
 
@@ -617,71 +617,71 @@ namespace Janus.Windows.TimeLine
 		{
 			// Commits or validates any open in-place edit before items are cloned.
 			ValidateEdit();
-			m_dragMasterItem = m_currentItem;
-			m_dragItemsList = new ArrayList();
+			draggedItem = focusedItem;
+			draggedItems = new ArrayList();
 			foreach (ITimeLineObject dragItem in SelectedItems)
 			{
 				if (dragItem.ItemType == ItemType.TimeLineItem)
 				{
-					ItemDragEventArgs ide = new ItemDragEventArgs(dragItem.Item, m_dragType);
+					ItemDragEventArgs ide = new ItemDragEventArgs(dragItem.Item, dragType);
 					OnItemDrag(ide);
 					if (!ide.Cancel)
 					{
 						// Each drag works on a clone. An item whose ItemDrag is cancelled is
 						// neither cloned nor deselected.
 						TimeLineItem test = dragItem.Item.Clone();
-						m_dragItemsList.Add(test);
-						if (dragItem.Item == m_currentItem)
-							m_dragMasterItem = test;
+						draggedItems.Add(test);
+						if (dragItem.Item == focusedItem)
+							draggedItem = test;
 						dragItem.Item.IsSelectedInternal = false;
 					}
 					else
-						if (ide.Item == m_currentItem)
-						m_dragMasterItem = null;
+						if (ide.Item == focusedItem)
+						draggedItem = null;
 				}
 			}
-			if (m_dragItemsList.Count == 0)
+			if (draggedItems.Count == 0)
 				return;
 			// If the current item was cancelled or not selected, the first clone drives the drag
 			// instead.
-			if (m_dragMasterItem == null)
-				m_dragMasterItem = (TimeLineItem)m_dragItemsList[0];
+			if (draggedItem == null)
+				draggedItem = (TimeLineItem)draggedItems[0];
 			// Grab offset from the item's left edge, measured in bottom-tier units rather than
 			// pixels. AllMove subtracts it so the item keeps its position under the pointer
 			// instead of jumping its start to the pointer.
-			m_dragYOffset = (this.m_StartPoint.X - (int)(m_dragMasterItem.Rectangle.X)) / tempHTierWidth;
+			dragOffset = (this.mouseDownLocation.X - (int)(draggedItem.Rectangle.X)) / tempHTierWidth;
 			
 			bool allowDrop = this.AllowDrop;
 			// The control must accept drops onto itself for its own drag events to fire. The
 			// previous AllowDrop value is put back after the drag.
 			NativeMethods.SetAllowDrop(this, true);
-			this.m_dragging = true;
+			this.dragging = true;
 
 			
 			// DoDragDrop blocks until the drop or cancel. Clones show the preview while dragging,
 			// and the real items change only afterwards in MouseRedrop, and only if
 			// OnQueryContinueDrag saw a Drop action.
-			if (m_dragType == ItemDragType.Move)
+			if (dragType == ItemDragType.Move)
 				this.DoDragDrop(
-					m_dragMasterItem, DragDropEffects.Copy |
+					draggedItem, DragDropEffects.Copy |
 					DragDropEffects.Move | DragDropEffects.Scroll);
 			else
-				this.DoDragDrop(m_dragMasterItem, DragDropEffects.Move);
+				this.DoDragDrop(draggedItem, DragDropEffects.Move);
 			if (this.m_mouseUnDroped)
 			{
 				this.MouseRedrop(this.PointToClient(Cursor.Position));
 				this.m_mouseUnDroped = false;
 			}
 			// Reselects the items deselected above, whether the drag was dropped or cancelled.
-			foreach (TimeLineItem x in m_dragItemsList)
+			foreach (TimeLineItem x in draggedItems)
 			{
 				x.Item.IsSelectedInternal = true;
 			}
 
-			m_dragging = false;
+			dragging = false;
 			NativeMethods.SetAllowDrop(this, allowDrop);
-			m_dragItemsList = null;
-			m_StartPoint = Point.Empty;
+			draggedItems = null;
+			mouseDownLocation = Point.Empty;
 			Invalidate();
 			Update();
 		}
@@ -689,7 +689,7 @@ namespace Janus.Windows.TimeLine
 		protected override void OnGiveFeedback(GiveFeedbackEventArgs e)
 		{
 			base.OnGiveFeedback(e);
-			if (m_dragType != ItemDragType.Move)
+			if (dragType != ItemDragType.Move)
 				e.UseDefaultCursors = false;
 			else
 				e.UseDefaultCursors = true;
@@ -698,7 +698,7 @@ namespace Janus.Windows.TimeLine
 		protected override void OnDragOver(DragEventArgs e)
 		{
 			base.OnDragOver(e);
-			if (this.m_dragging && m_dragType == ItemDragType.Move)
+			if (this.dragging && dragType == ItemDragType.Move)
 			{
 				e.Effect = DragDropEffects.Move;
 			}
@@ -707,7 +707,7 @@ namespace Janus.Windows.TimeLine
 		protected override void OnDragLeave(EventArgs e)
 		{
 			base.OnDragLeave(e);
-			if (this.m_dragging)
+			if (this.dragging)
 			{
 				DropNullTest();
 				Invalidate();
@@ -733,26 +733,26 @@ namespace Janus.Windows.TimeLine
 				if (dateTime == DateTime.MinValue)
 					this.DropNullTest();
 				else
-					if (m_dragType == ItemDragType.Move)
+					if (dragType == ItemDragType.Move)
 				{
 					AllMove(dateTime, pt);
 					DropUnHighlight();
 				}
 				else
-					if (m_dragType == ItemDragType.EndTimeChange)
+					if (dragType == ItemDragType.EndTimeChange)
 				{
 					if (this.m_SnapToGridLines)
 						dateTime = dateTime.AddSeconds(OOTest(dateTime, false));
 					// Clamped so a resize never makes the end earlier than the start.
-					if (dateTime < m_dragMasterItem.StartTime)
-						dateTime = m_dragMasterItem.StartTime;
+					if (dateTime < draggedItem.StartTime)
+						dateTime = draggedItem.StartTime;
 					ColDrag(dateTime,pt);
 				}
 				else
 				{
 					// Same rule for the start edge: it never goes past the end time.
-					if (dateTime > m_dragMasterItem.EndTime)
-						dateTime = m_dragMasterItem.EndTime;
+					if (dateTime > draggedItem.EndTime)
+						dateTime = draggedItem.EndTime;
 					RowDrag(dateTime,pt);
 				}
 				Invalidate();
@@ -761,7 +761,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// Flags the drop so DragInitiate applies it through MouseRedrop once DoDragDrop
 				// returns.
-				this.m_dragging = false;
+				this.dragging = false;
 				this.m_mouseUnDroped = true;
 			}
 			base.OnQueryContinueDrag (e);
@@ -769,7 +769,7 @@ namespace Janus.Windows.TimeLine
 
 		private void DropNullTest()
 		{
-			foreach (TimeLineItem item in this.m_dragItemsList)
+			foreach (TimeLineItem item in this.draggedItems)
 			{
 				item.ReverseDragValues();
 			}
@@ -782,12 +782,12 @@ namespace Janus.Windows.TimeLine
 		{
 			// Taken before the move so that the group holding the item before the drop gets its
 			// rows refreshed.
-			RowInfo dropRow = GetRowOfItem(m_dragMasterItem.Item);
-			if (m_dragType == ItemDragType.Move)
+			RowInfo dropRow = GetRowOfItem(draggedItem.Item);
+			if (dragType == ItemDragType.Move)
 			{
 				// The target group is read at the master clone's dragged Y, so every dragged item
 				// goes to the same group.
-				TimeLineGroupRow dRow=GetGroupRowAt(new Point(pt.X,(int)m_dragMasterItem.Rectangle.Y));
+				TimeLineGroupRow dRow=GetGroupRowAt(new Point(pt.X,(int)draggedItem.Rectangle.Y));
 				bool CanDoDataEntery = CheckCanDoDataEntry(dRow);
 				// A null target means only the times change. This happens when group change is not
 				// allowed or any field in the group chain is read-only.
@@ -795,7 +795,7 @@ namespace Janus.Windows.TimeLine
 					dRow = null;
 				DropUnHighlight();
 				DateTime rowStartTime;
-				foreach (TimeLineItem x in this.m_dragItemsList)
+				foreach (TimeLineItem x in this.draggedItems)
 				{
 					if (this.m_SnapToGridLines)
 					{
@@ -819,10 +819,10 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			else if (m_dragType == ItemDragType.EndTimeChange)
-				m_dragMasterItem.Item.EndTime = m_dragMasterItem.EndTime;
+			else if (dragType == ItemDragType.EndTimeChange)
+				draggedItem.Item.EndTime = draggedItem.EndTime;
 			else
-				m_dragMasterItem.Item.StartTime = m_dragMasterItem.StartTime;
+				draggedItem.Item.StartTime = draggedItem.StartTime;
 			if (dropRow != null && dropRow.GroupRow != null)
 				dropRow.GroupRow.GroupRootRow.Root.RefreshRows();
 			ResetDrag();
@@ -838,34 +838,34 @@ namespace Janus.Windows.TimeLine
 		private void ColDrag(DateTime date, Point pt)
 		{
 			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
-			DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,m_dragMasterItem.Item.StartTime,date,dGroupRow);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,draggedItem.Item.StartTime,date,dGroupRow);
 			OnDraggingItem(drgie);
 			if (drgie.Cancel)
 				return;
-			double dur = Duration(m_dragMasterItem.StartTime,date);
-			this.m_dragMasterItem.EndTime = date;
-			this.m_dragMasterItem.DragDuration = dur;
+			double dur = Duration(draggedItem.StartTime,date);
+			this.draggedItem.EndTime = date;
+			this.draggedItem.DragDuration = dur;
 			// Pixel width equals the duration in bottom-tier units times the unit width. For
 			// example, 2.5 units × 30 px gives 75 px.
-			this.m_dragMasterItem.DragWidth = dur*tempHTierWidth;
+			this.draggedItem.DragWidth = dur*tempHTierWidth;
 		}
 
 		private void RowDrag(DateTime date, Point pt)
 		{
 			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
-			DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,date,m_dragMasterItem.Item.EndTime,dGroupRow);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,date,draggedItem.Item.EndTime,dGroupRow);
 			OnDraggingItem(drgie);
 			if (drgie.Cancel)
 				return;
-			this.m_dragMasterItem.StartTime = date;
+			this.draggedItem.StartTime = date;
 			double cumulativeWidth = Duration(myGridArea.Start, date);
 			// Pixel left of the new start: units since the grid start, minus the horizontal scroll
 			// offset, times the unit width.
 			float dragX = this.ClientRectangle.Left + (float)((cumulativeWidth - hOffset)*tempHTierWidth);
-			this.m_dragMasterItem.DragLeft = (int)dragX;
-			double dragDur = Duration(date,this.m_dragMasterItem.EndTime);
-			this.m_dragMasterItem.DragDuration = dragDur;
-			this.m_dragMasterItem.DragWidth= dragDur*tempHTierWidth;
+			this.draggedItem.DragLeft = (int)dragX;
+			double dragDur = Duration(date,this.draggedItem.EndTime);
+			this.draggedItem.DragDuration = dragDur;
+			this.draggedItem.DragWidth= dragDur*tempHTierWidth;
 		}
 
 		//returns true if the items may be moved to the group row
@@ -889,18 +889,18 @@ namespace Janus.Windows.TimeLine
 			try
 			{
 				TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
-				if (m_dragMasterItem == null || m_dragItemsList == null)
+				if (draggedItem == null || draggedItems == null)
 					return;
 				// Converts the pointer time back to the item's start by removing the grab offset
 				// in bottom-tier intervals. The DraggingItem event therefore reports the start and
 				// end the item would get.
-				DateTime dragStart = AddIntervals(date, -(float)m_dragYOffset);
-				DraggingItemEventArgs drgie = new DraggingItemEventArgs(m_dragMasterItem.Item,m_dragType,dragStart,dragStart.Add(m_dragMasterItem.Duration),dGroupRow);
+				DateTime dragStart = AddIntervals(date, -(float)dragOffset);
+				DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,dragStart,dragStart.Add(draggedItem.Duration),dGroupRow);
 				OnDraggingItem(drgie);
 				if (drgie.Cancel)
 					return;
 				double cumulativeWidth = Duration(MinDate, date);
-				cumulativeWidth -= m_dragMasterItem.DragPosition;
+				cumulativeWidth -= draggedItem.DragPosition;
 				int level = -1;
 				RowInfo row = GetRowAt(pt);
 				bool canChangeGroup = CheckCanDoDataEntry(dGroupRow);
@@ -916,10 +916,10 @@ namespace Janus.Windows.TimeLine
 					else
 						level = row.Level;
 				}
-				foreach (TimeLineItem item in m_dragItemsList)
+				foreach (TimeLineItem item in draggedItems)
 				{
-					item.DragPosition = item.DragPosition + (cumulativeWidth - m_dragYOffset);
-					item.DragEndPosition = item.DragEndPosition + (cumulativeWidth - m_dragYOffset);
+					item.DragPosition = item.DragPosition + (cumulativeWidth - dragOffset);
+					item.DragEndPosition = item.DragEndPosition + (cumulativeWidth - dragOffset);
 					if (level >= 0)
 					{
 						item.DragGroupLevel = level;
@@ -947,57 +947,57 @@ namespace Janus.Windows.TimeLine
 				// first, so corners scroll horizontally.
 				if ( pt.X >= this.ClientRectangle.Right - 20)
 				{
-					m_OvDirection=true;
+					overscrollDirection=true;
 					scroll=true;
-					m_OvVertical = false;
+					overscrollVertical = false;
 				}
 				else if ( pt.X <= this.ColumnRowTestX() || (this.ColumnRowTestX() == this.ClientRectangle.Left && pt.X <= this.ColumnRowTestX() + 20))
 				{
-					m_OvDirection=false;
+					overscrollDirection=false;
 					scroll=true;
-					m_OvVertical = false;
+					overscrollVertical = false;
 				}
 				else if ( pt.Y + 20>= this.ClientRectangle.Bottom)
 				{
-					m_OvDirection=true;
+					overscrollDirection=true;
 					scroll=true;
-					m_OvVertical = true;
+					overscrollVertical = true;
 				}
 				else if ( pt.Y <= TopTierHeight + this.ClientRectangle.Top + 1)
 				{
-					m_OvDirection=false;
+					overscrollDirection=false;
 					scroll=true;
-					m_OvVertical = true;
+					overscrollVertical = true;
 				}
 			}
 			if (scroll == true)
 			{
-				if (m_Overscroll== false)
+				if (overscroll== false)
 				{
-					m_Overscroll = true;
-					m_OverTime = System.DateTime.Now.Ticks;
+					overscroll = true;
+					overTime = System.DateTime.Now.Ticks;
 				}
 				else
 				{
 					// Ticks are 100 ns, so dividing by 10000 gives milliseconds. It scrolls at
 					// most one step per 50 ms. The first call into the band only starts the clock.
-					long msec = System.DateTime.Now.Ticks - m_OverTime;
+					long msec = System.DateTime.Now.Ticks - overTime;
 					if ((msec/10000)>= 50)
 					{
 						OverUpdate();
-						m_OverTime = System.DateTime.Now.Ticks;
+						overTime = System.DateTime.Now.Ticks;
 					}
 				}
 			}
 			else
-				m_Overscroll = false;
+				overscroll = false;
 		}
 
 		private void OverUpdate()
 		{	
-			if (m_OvVertical)
+			if (overscrollVertical)
 			{
-				if (m_OvDirection)
+				if (overscrollDirection)
 				{
 					this.VScrollBar.Value++;
 				}
@@ -1008,7 +1008,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				if (m_OvDirection)
+				if (overscrollDirection)
 				{
 					// Setting Value does not raise the Scroll event, so the horizontal step
 					// reports itself through OnHorizontalScroll.
@@ -1046,10 +1046,10 @@ namespace Janus.Windows.TimeLine
 		protected override void OnMouseMove(MouseEventArgs e)
 		{
 			base.OnMouseMove (e);
-			if (e.Button == MouseButtons.Left && !m_StartPoint.IsEmpty && IsOutsideDragSize(e.X,e.Y))
+			if (e.Button == MouseButtons.Left && !mouseDownLocation.IsEmpty && IsOutsideDragSize(e.X,e.Y))
 			{
 				bool pickup=false;
-				Rectangle rec = this.m_currentItem.Bounds;
+				Rectangle rec = this.focusedItem.Bounds;
 				bool AddSmidge = false;
 				// Items narrower than 10 px are hit-tested as 10 px wide so a resize can still be
 				// grabbed. The pointer's direction then picks which edge moves.
@@ -1058,40 +1058,40 @@ namespace Janus.Windows.TimeLine
 					rec.Width=10;
 					AddSmidge = true;
 				}
-				if (((this.allowItemDrag & AllowItemDrag.Resize) == AllowItemDrag.Resize) && rec.Contains(m_StartPoint))
+				if (((this.allowItemDrag & AllowItemDrag.Resize) == AllowItemDrag.Resize) && rec.Contains(mouseDownLocation))
 				{
 					
 					if (AddSmidge)
 					{
-						if (m_StartPoint.X < e.X)
-							m_dragType = ItemDragType.EndTimeChange;
+						if (mouseDownLocation.X < e.X)
+							dragType = ItemDragType.EndTimeChange;
 						else
-							m_dragType = ItemDragType.StartTimeChange;
+							dragType = ItemDragType.StartTimeChange;
 						pickup=true;
 					}
 					else
-						if (m_StartPoint.X >= (rec.Right-5))
+						if (mouseDownLocation.X >= (rec.Right-5))
 					{
-						m_dragType = ItemDragType.EndTimeChange;
+						dragType = ItemDragType.EndTimeChange;
 						pickup=true;
 					}
 					else
-						if (m_StartPoint.X <= (rec.X+5))
+						if (mouseDownLocation.X <= (rec.X+5))
 					{
-						m_dragType = ItemDragType.StartTimeChange;
+						dragType = ItemDragType.StartTimeChange;
 						pickup=true;
 					}
 					else
 						if ((this.allowItemDrag & AllowItemDrag.Move)==AllowItemDrag.Move)
 					{
-						m_dragType = ItemDragType.Move;
+						dragType = ItemDragType.Move;
 						pickup=true;
 					}
 				}
 				else
 					if ((this.allowItemDrag & AllowItemDrag.Move)==AllowItemDrag.Move)
 				{
-					m_dragType = ItemDragType.Move;
+					dragType = ItemDragType.Move;
 					pickup=true;
 				}
 				if (pickup)
@@ -1110,11 +1110,11 @@ namespace Janus.Windows.TimeLine
 					if (e.X >= ClientRectangle.Right)
 					{
 						endTime = this.GetDateTimeAt(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
-						this.FirstDate = m_firstDate.AddSeconds(this.HOffsetDiff(false));
+						this.FirstDate = firstDate.AddSeconds(this.HOffsetDiff(false));
 					}
 					else if (e.X <= ClientRectangle.Left)
 					{
-						endTime = m_firstDate.AddSeconds(-this.HOffsetDiff(true));
+						endTime = firstDate.AddSeconds(-this.HOffsetDiff(true));
 						this.FirstDate = endTime;
 					}
 				}
@@ -1123,18 +1123,18 @@ namespace Janus.Windows.TimeLine
 
 				// Keeps Start before End. When dragging left of the anchor, the pointer becomes
 				// Start, and the anchor plus one interval becomes End.
-				if (endTime < m_boundsStartTime)
+				if (endTime < boundsStartTime)
 				{
-					if (endTime != m_boundsDiffRec.Start)
+					if (endTime != boundsDiffRange.Start)
 					{
-						m_boundsDiffRec.Start = endTime;
-						m_boundsDiffRec.End = m_boundsStartTime.AddSeconds(this.HOffsetDiff(false));
+						boundsDiffRange.Start = endTime;
+						boundsDiffRange.End = boundsStartTime.AddSeconds(this.HOffsetDiff(false));
 					}
 				}
-				else if ((endTime != m_boundsDiffRec.Start)||(endTime != m_boundsDiffRec.End))
+				else if ((endTime != boundsDiffRange.Start)||(endTime != boundsDiffRange.End))
 				{
-					m_boundsDiffRec.End = endTime.AddSeconds(this.HOffsetDiff(false));
-					m_boundsDiffRec.Start = m_boundsStartTime;
+					boundsDiffRange.End = endTime.AddSeconds(this.HOffsetDiff(false));
+					boundsDiffRange.Start = boundsStartTime;
 				}
 				this.Invalidate(this.BottomTier.Rectangle );
 				return;
@@ -1191,24 +1191,24 @@ namespace Janus.Windows.TimeLine
 		#region Editing
 		private TimeLineItem TimerItem
 		{
-			get { return m_timerItem; }
+			get { return timerItem; }
 			set
             {
-                if (m_timerItem != value)
+                if (timerItem != value)
                 {
                     // Restarts the count for the new item. The previous item is marked elapsed so
                     // it stops waiting.
                     hotItemTimer = 0;
-                    if (m_timerItem != null)
+                    if (timerItem != null)
                     {
-                        m_timerItem.TimerElapsed = true;
+                        timerItem.TimerElapsed = true;
                     }
-                    m_timerItem = value;
-                    if (m_timerItem != null)
+                    timerItem = value;
+                    if (timerItem != null)
                     {
-                        m_timerItem.TimerElapsed = false;
-                        ttTimer.Interval = 300;
-                        ttTimer.Start();
+                        timerItem.TimerElapsed = false;
+                        timer.Interval = 300;
+                        timer.Start();
                     }
                 }
             }
@@ -1218,19 +1218,19 @@ namespace Janus.Windows.TimeLine
 		#region InPlace Editing 
 		internal void StopEdit()
 		{
-			m_editItem = null;
+			editingItem = null;
 			// Discards the editor without writing its text back. The InPlaceEditItem setter is the
 			// path that commits.
-			m_sEditItem.Dispose();
-			m_sEditItem = null;
+			itemEditor.Dispose();
+			itemEditor = null;
 		}
 
 		internal bool ValidateEdit()
 		{
-			if (m_sEditItem != null)
+			if (itemEditor != null)
 			{
-				string newText = m_sEditItem.EditTextBox.Text;
-				ValidatingItemTextEventArgs e = new ValidatingItemTextEventArgs(m_editItem, newText);
+				string newText = itemEditor.EditTextBox.Text;
+				ValidatingItemTextEventArgs e = new ValidatingItemTextEventArgs(editingItem, newText);
 				OnValidatingItemText(e);
 				// On success, clearing InPlaceEditItem commits the text. On cancel the editor
 				// stays open and regains focus.
@@ -1240,7 +1240,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					NativeMethods.FocusContainer(m_sEditItem.EditTextBox);
+					NativeMethods.FocusContainer(itemEditor.EditTextBox);
 				}
 				return !e.Cancel;
 			}
@@ -1253,23 +1253,23 @@ namespace Janus.Windows.TimeLine
 
 		internal TimeLineItem InPlaceEditItem
 		{
-			get { return m_editItem; }
+			get { return editingItem; }
 			set
 			{
-				if (m_editItem != value)
+				if (editingItem != value)
 				{
 					HideToolTip();
-					if (m_sEditItem != null && m_editItem != null)
+					if (itemEditor != null && editingItem != null)
 					{
 						// The old item's text is committed before switching to the new item.
-						m_editItem.Text = m_sEditItem.EditTextBox.Text;
-						UpdateItemText(m_editItem);
-						m_sEditItem.Dispose();
-						m_sEditItem = null;
+						editingItem.Text = itemEditor.EditTextBox.Text;
+						UpdateItemText(editingItem);
+						itemEditor.Dispose();
+						itemEditor = null;
 					}
-					m_editItem = value;
-					if (m_editItem != null && m_allowEdit)
-						ttTimer.Start();
+					editingItem = value;
+					if (editingItem != null && allowEdit)
+						timer.Start();
 				}
 			}
 		}
