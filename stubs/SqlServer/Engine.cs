@@ -525,7 +525,7 @@ namespace SqlServerStub
                 {
                     var saved = capture; capture = new List<object[]>();
                     List<object[]> rows;
-                    try { RunExec(s.Source, f); } finally { rows = capture; capture = saved; }
+                    try { Run(s.Source, f); } finally { rows = capture; capture = saved; }
                     if (fmtOnly) return;
                     foreach (var row in rows)
                     {

@@ -53,7 +53,13 @@ namespace SqlServerStub
         }
 
         // ------------------------------------------------------------ values
-        public static string Canon(DateTime d) { return d.ToString(DateFormat, Inv); }
+        /// <summary>Stored date text, at SQL Server's datetime precision (1/300 s), so values go to clients and back unchanged.</summary>
+        public static string Canon(DateTime d)
+        {
+            double ms = (d.Ticks % TimeSpan.TicksPerSecond) / (double)TimeSpan.TicksPerMillisecond;
+            d = d.AddTicks(-(d.Ticks % TimeSpan.TicksPerSecond)).AddMilliseconds(Math.Round(Math.Round(ms * 0.3) / 0.3));
+            return d.ToString(DateFormat, Inv);
+        }
 
         /// <summary>A .NET value (from a TDS parameter) as SQLite keeps it.</summary>
         public static object ToSqlite(object v)
@@ -262,7 +268,7 @@ namespace SqlServerStub
             f("tsql_getdate", a => Canon(DateTime.Now));
             f("tsql_getutcdate", a => Canon(DateTime.UtcNow));
             f("tsql_len", a => A(a, 0) == null ? null : (object)(long)ToText(a[0]).TrimEnd(' ').Length);
-            f("tsql_datalength", a => A(a, 0) == null ? null : (object)(long)(a[0] is byte[] ? ((byte[])a[0]).Length : ToText(a[0]).Length));
+            f("tsql_datalength", a => A(a, 0) == null ? null : (object)(long)(a[0] is byte[] ? ((byte[])a[0]).Length : a[0] is long || a[0] is double ? 8 : ToText(a[0]).Length));
             f("tsql_charindex", a =>
             {
                 if (A(a, 0) == null || A(a, 1) == null) return null;
