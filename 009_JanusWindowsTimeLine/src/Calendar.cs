@@ -926,10 +926,10 @@ namespace Janus.Windows.TimeLine
 				g.FillRectangle(backBrush, ClientRectangle);
 
 
-				TimeLineFormatStyle daysBackStyle = TimeLineFormatStyle.a(monthBackgroundStyle);
-				TimeLineFormatStyle headingStyle = TimeLineFormatStyle.a(headerFormatStyle);
+				TimeLineFormatStyle daysBackStyle = TimeLineFormatStyle.GetVersion1Style(monthBackgroundStyle);
+				TimeLineFormatStyle headingStyle = TimeLineFormatStyle.GetVersion1Style(headerFormatStyle);
 
-				Brush bgBrush = daysBackStyle.a(ClientRectangle);
+				Brush bgBrush = daysBackStyle.GetBackColorBrush(ClientRectangle);
 				if (bgBrush != null)
 				{
 					g.FillRectangle(bgBrush, e.ClipRectangle);
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.TimeLine
 								// it fills, which keeps a gradient from ending exactly at the
 								// edge.
 								rrt2.Height += 1;
-								Brush solidBrushV = HeaderFormatStyle.a(rrt2);
+								Brush solidBrushV = HeaderFormatStyle.GetBackColorBrush(rrt2);
 								rrt2.Height -= 1;
 								if (this.columns > 1)
 								{
@@ -1066,11 +1066,11 @@ namespace Janus.Windows.TimeLine
 							Brush brush = null;
 							if (indexTodayText.a() || indexTodayText.b())
 							{
-								brush = SelectedFormatStyle.a(rec);
+								brush = SelectedFormatStyle.GetBackColorBrush(rec);
 							}
 							else
 							{
-								brush = HeaderFormatStyle.a(rec);
+								brush = HeaderFormatStyle.GetBackColorBrush(rec);
 							}
 
 							if (brush != null)
@@ -1087,7 +1087,7 @@ namespace Janus.Windows.TimeLine
 								drawFormat.FormatFlags |= StringFormatFlags.DirectionRightToLeft;
 							}
 
-							g.DrawString(TodayText, HeaderFormatStyle.ara(this.Font), HeaderFormatStyle.a(ForeColor), rec, drawFormat);
+							g.DrawString(TodayText, HeaderFormatStyle.GetStyleFont(this.Font), HeaderFormatStyle.GetForeColorBrush(ForeColor), rec, drawFormat);
 
 							if (indexTodayText.b() || indexTodayText.a())
 							{
@@ -1119,15 +1119,15 @@ namespace Janus.Windows.TimeLine
 				// Disposes the helper and background brush created during this paint.
 				this.Clear();
 
-				this.HeaderFormatStyle.aqy();
+				this.HeaderFormatStyle.ResetCache();
 
 				if (scrollBarStyle != null)
 				{
 					scrollBarStyle.m();
 				}
 
-				daysBackStyle.aqy();
-				headingStyle.aqy();
+				daysBackStyle.ResetCache();
+				headingStyle.ResetCache();
 			}
 			catch (Exception exc)
 			{
@@ -1140,7 +1140,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// The brush is built one pixel wider on each side than the cell it fills.
 			rect.Inflate(1, 0);
-			return backStyle.a(rect);
+			return backStyle.GetBackColorBrush(rect);
 		}
 
 		private void Clear()
@@ -1236,13 +1236,13 @@ namespace Janus.Windows.TimeLine
 			// Precedence: selected, then trailing, then normal weekday style.
 			if ( isSelected )
 			{
-				return selectdStyle.a(info.a());
+				return selectdStyle.GetBackColorBrush(info.a());
 			}
 			if (info.a())
 			{
-				return trailingStyle.a(info.a());
+				return trailingStyle.GetBackColorBrush(info.a());
 			}
-				return	weekDay.a(info.a());
+				return	weekDay.GetBackColorBrush(info.a());
 		}
 
 		private Font GetDayFont(CalendarDay info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
@@ -1250,15 +1250,15 @@ namespace Janus.Windows.TimeLine
 			Font font = null;
 			if (isSelected)
 			{
-				font = selectdStyle.ara(base.Font);
+				font = selectdStyle.GetStyleFont(base.Font);
 			}
 			else if (info.a())
 			{
-				font = trailingStyle.ara(base.Font);
+				font = trailingStyle.GetStyleFont(base.Font);
 			}
 			else
 			{
-				font = weekDay.ara(base.Font);
+				font = weekDay.GetStyleFont(base.Font);
 			}
 			return font;
 		}
@@ -1274,13 +1274,13 @@ namespace Janus.Windows.TimeLine
 			}
 			if (isSelected)
 			{
-				return selectdStyle.a(ForeColor);
+				return selectdStyle.GetForeColorBrush(ForeColor);
 			}
 			if (info.a())
 			{
-				return trailingStyle.a(ForeColor);
+				return trailingStyle.GetForeColorBrush(ForeColor);
 			}
-			return weekDay.a(ForeColor);
+			return weekDay.GetForeColorBrush(ForeColor);
 		}
 
 		private void DayInRect(Graphics g, CalendarMonth info) 
@@ -1290,10 +1290,10 @@ namespace Janus.Windows.TimeLine
 			drawFormat.Alignment = StringAlignment.Far;
 			drawFormat.LineAlignment = StringAlignment.Center;
 			drawFormat.FormatFlags = StringFormatFlags.NoWrap;
-			TimeLineFormatStyle df7 = TimeLineFormatStyle.a(daysFormatStyle);
-			TimeLineFormatStyle df1 = df7.aqz(this.selectedFormatStyle);
-			TimeLineFormatStyle df2 = df7.aqz(this.trailingFormatStyle);
-			TimeLineFormatStyle style4 = df7.aqz(this.dayHeadersFormatStyle);
+			TimeLineFormatStyle df7 = TimeLineFormatStyle.GetVersion1Style(daysFormatStyle);
+			TimeLineFormatStyle df1 = df7.Override(this.selectedFormatStyle);
+			TimeLineFormatStyle df2 = df7.Override(this.trailingFormatStyle);
+			TimeLineFormatStyle style4 = df7.Override(this.dayHeadersFormatStyle);
 			if (this.headerFormatStyle.BackColorGradient.IsEmpty)
 			{
 				this.gridPen = new Pen(ControlPaint.Dark(this.headerFormatStyle.BackColor, 0f));
@@ -1303,8 +1303,8 @@ namespace Janus.Windows.TimeLine
 				this.gridPen = new Pen(ControlPaint.Dark(this.headerFormatStyle.BackColorGradient, 0f));
 			}
 			DateTimeFormatInfo currentInfo = DateTimeFormatInfo.CurrentInfo;
-			this.dayHeaderBrush = style4.a(ForeColor);
-			Font font = style4.ara(base.Font);
+			this.dayHeaderBrush = style4.GetForeColorBrush(ForeColor);
+			Font font = style4.GetStyleFont(base.Font);
 			int lastWeekBottom = 0;
 			int firstWeekTop = 0;
 			int num3 = 0;
@@ -1316,7 +1316,7 @@ namespace Janus.Windows.TimeLine
 				Rectangle headerRect = info2.a();
 				headerRect.Height = headerRect.Height-1;
 				g.DrawLine(gridPen, headerRect.Left, headerRect.Bottom, headerRect.Right, headerRect.Bottom);
-				Brush brush2 = style4.a(headerRect);
+				Brush brush2 = style4.GetBackColorBrush(headerRect);
 				if (brush2 != null)
 				{
 					g.FillRectangle(brush2, headerRect);
@@ -1443,9 +1443,9 @@ namespace Janus.Windows.TimeLine
 				firstWeekTop = info.aqc(0).a().Bottom;
 				g.DrawLine(this.gridPen, info.b().Right, firstWeekTop, info.b().Right, lastWeekBottom);
 			}
-			df7.aqy();
-			df1.aqy();
-			df2.aqy();
+			df7.ResetCache();
+			df1.ResetCache();
+			df2.ResetCache();
 			this.gridPen.Dispose();
 			this.gridPen = null;
 			drawFormat.Dispose();
@@ -1636,7 +1636,7 @@ namespace Janus.Windows.TimeLine
 			{
 				backColor = style.BackColorGradient;
 			}
-			scrollButtons.a(g, rect, deflate, false, this.headerAppearance, backColor, style.a(rect));
+			scrollButtons.a(g, rect, deflate, false, this.headerAppearance, backColor, style.GetBackColorBrush(rect));
 			scrollButtons.m();
 			scrollButtons = null;
 		}
@@ -1646,8 +1646,8 @@ namespace Janus.Windows.TimeLine
 
 			this.DrawStringFromLeft(g, 
 				italicInfo.a(), 
-				style.ara(this.HeaderFont), 
-				style.a(ForeColor), 
+				style.GetStyleFont(this.HeaderFont), 
+				style.GetForeColorBrush(ForeColor), 
 				rect, 
 				StringAlignment.Center, 
 				StringAlignment.Center, 
@@ -2793,15 +2793,15 @@ namespace Janus.Windows.TimeLine
 		{
 			if (headerFormatStyle != null)
 			{
-				HeaderFormatStyle.a(CurrentVisualStyle);
+				HeaderFormatStyle.SetVisualStyle(CurrentVisualStyle);
 			}
 			if (selectedFormatStyle != null)
 			{
-				SelectedFormatStyle.a(CurrentVisualStyle);
+				SelectedFormatStyle.SetVisualStyle(CurrentVisualStyle);
 			}
 			if (trailingFormatStyle != null)
 			{
-				TrailingFormatStyle.a(CurrentVisualStyle);
+				TrailingFormatStyle.SetVisualStyle(CurrentVisualStyle);
 			}
 		}
 		#endregion

@@ -38,11 +38,11 @@ namespace Janus.Windows.TimeLine
 			// later styles override earlier ones.
 			if (!group.FormatStyle.c())
 			{
-				formatStyle2 = formatStyle2.aqz(group.FormatStyle);
+				formatStyle2 = formatStyle2.Override(group.FormatStyle);
 			}
 			if (!timeLineGroupRow.FormatStyle.c())
 			{
-				formatStyle2 = formatStyle2.aqz(timeLineGroupRow.FormatStyle);
+				formatStyle2 = formatStyle2.Override(timeLineGroupRow.FormatStyle);
 			}
 			// Taken before the selection styles are merged, so the expand glyph is drawn without
 			// selection colours.
@@ -56,12 +56,12 @@ namespace Janus.Windows.TimeLine
 				{
 					if (this.hideSelection == HideSelection.HighlightInactive)
 					{
-						formatStyle2 = formatStyle2.aqz(this.selectedInactiveFormatStyle);
+						formatStyle2 = formatStyle2.Override(this.selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					formatStyle2 = formatStyle2.aqz(this.selectedFormatStyle);
+					formatStyle2 = formatStyle2.Override(this.selectedFormatStyle);
 				}
 			}
 			Rectangle rectangle2 = new Rectangle(num2 + this.groupIndent + 5, rect2.Top, rect2.Width - num2 + 1, this.RowHeight);
@@ -92,9 +92,9 @@ namespace Janus.Windows.TimeLine
 					TimeLineFormatStyle timeLineFormatStyle2 = formatStyle;
 					if (!timescaleCollection.FormatStyle.c())
 					{
-						timeLineFormatStyle2 = timeLineFormatStyle2.aqz(timescaleCollection.FormatStyle);
+						timeLineFormatStyle2 = timeLineFormatStyle2.Override(timescaleCollection.FormatStyle);
 					}
-					Brush brush = timeLineFormatStyle2.a(rectangle5);
+					Brush brush = timeLineFormatStyle2.GetBackColorBrush(rectangle5);
 					if (brush != null)
 					{
 						graphics.FillRectangle(brush, rectangle4);
@@ -103,7 +103,7 @@ namespace Janus.Windows.TimeLine
 					{
 						this.a(graphics, rectangle5, timeLineFormatStyle2.BackgroundImage, timeLineFormatStyle2.BackgroundImageDrawMode, rectangle4);
 					}
-					timeLineFormatStyle2.aqy();
+					timeLineFormatStyle2.ResetCache();
 				}
 				else
 				{
@@ -125,7 +125,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				Brush brush = formatStyle2.a(rect2);
+				Brush brush = formatStyle2.GetBackColorBrush(rect2);
 				if (brush != null)
 				{
 					graphics.FillRectangle(brush, rect2);
@@ -160,13 +160,13 @@ namespace Janus.Windows.TimeLine
 				// The caption moves right by the image width plus a 2 px gap.
 				rectangle2.X += size.Width + 2;
 			}
-			Font font = formatStyle2.ara(this.Font);
-			Brush brush2 = formatStyle2.a(this.ForeColor);
+			Font font = formatStyle2.GetStyleFont(this.Font);
+			Brush brush2 = formatStyle2.GetForeColorBrush(this.ForeColor);
 			string text = timeLineGroupRow.GroupCaption;
 			text = text.Replace("&&", "&");
 			if (text.Length > 0 && brush2 != null)
 			{
-				graphics.DrawString(text, formatStyle2.ara(this.Font), brush2, rectangle2, stringFormat);
+				graphics.DrawString(text, formatStyle2.GetStyleFont(this.Font), brush2, rectangle2, stringFormat);
 			}
 			// The glyph needs a fore colour, so the control's ForeColor fills in when the style
 			// has none.
@@ -175,8 +175,8 @@ namespace Janus.Windows.TimeLine
 				timeLineFormatStyle.ForeColor = this.ForeColor;
 			}
 			this.a(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.c(), false, isGroupSelected, jnsq.b());
-			formatStyle2.aqy();
-			timeLineFormatStyle.aqy();
+			formatStyle2.ResetCache();
+			timeLineFormatStyle.ResetCache();
 		}
 		[
 		Description("Specifies which rule is used to determine the first calendar week of the year."),
@@ -376,7 +376,7 @@ namespace Janus.Windows.TimeLine
 			System.Drawing.Rectangle zero = System.Drawing.Rectangle.Empty;
 			System.DateTime time = baseTime;
 			string s = this.a(timescale);
-			Brush brush = formatStyle.a(this.ForeColor);
+			Brush brush = formatStyle.GetForeColorBrush(this.ForeColor);
 			// Seconds covered by one column of width colWidth; this converts time to pixels. Hour,
 			// Count 2, 3600 s per column and colWidth 50 give a 100 px label cell.
 			int colDurationSeconds = this.b(dateTime, false);
@@ -488,7 +488,7 @@ namespace Janus.Windows.TimeLine
 				baseTime = time;
 				if (drawNewTimes && this.dropDownNavigator)
 				{
-					hs.a(graphics, zero, formatStyle.arb(this.ForeColor));
+					hs.a(graphics, zero, formatStyle.GetActualColor(this.ForeColor));
 				}
 			}
 			while (num < rectangle.Right);
@@ -690,7 +690,7 @@ namespace Janus.Windows.TimeLine
 			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			bool flag = this.b(area);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, F(), D(), E());
-			formatStyle = formatStyle.aqz(timescale.FormatStyle);
+			formatStyle = formatStyle.Override(timescale.FormatStyle);
 			Brush ab = null;
 			if (flag)
 			{
@@ -731,7 +731,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				ab = formatStyle.a(System.Drawing.Rectangle.Ceiling(clipRectangle));
+				ab = formatStyle.GetBackColorBrush(System.Drawing.Rectangle.Ceiling(clipRectangle));
 				if (ab != null)
 				{
 					graphics.FillRectangle(ab, clipRectangle);
@@ -752,17 +752,17 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.hideSelection == HideSelection.HighlightInactive)
 						{
-							formatStyle2 = formatStyle.aqz(this.selectedInactiveFormatStyle);
+							formatStyle2 = formatStyle.Override(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.aqz(this.selectedFormatStyle);
+						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
 					}
 					RectangleF a = this.a(clipRectangle);
 					if (formatStyle2 != null)
 					{
-						ab = formatStyle2.a(Rectangle.Ceiling(a));
+						ab = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
 					}
 					if (ab != null)
 					{
@@ -774,7 +774,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (formatStyle2 != null)
 					{
-						formatStyle2.aqy();
+						formatStyle2.ResetCache();
 					}
 				}
 			}
@@ -794,7 +794,7 @@ namespace Janus.Windows.TimeLine
 			pen = null;
 			f.Dispose();
 			f = null;
-			formatStyle.aqy();
+			formatStyle.ResetCache();
 		}
 
 		/// <summary>
@@ -809,7 +809,7 @@ namespace Janus.Windows.TimeLine
 			Brush br = null;
 			bool flag = this.b(ThemedArea.LowerTierScale);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, F(), D(), E());
-			formatStyle = formatStyle.aqz(this.BottomTier.FormatStyle);
+			formatStyle = formatStyle.Override(this.BottomTier.FormatStyle);
 			TimeLineFormatStyle formatStyle2 = null;
 			VisualStyle style = this.a(ThemedArea.LowerTierScale);
 			if (flag)
@@ -825,7 +825,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				br = formatStyle.a(rectangle);
+				br = formatStyle.GetBackColorBrush(rectangle);
 			}
 			if (br != null)
 			{
@@ -843,17 +843,17 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.hideSelection == (HideSelection.HighlightInactive))
 						{
-							formatStyle2 = formatStyle.aqz(this.selectedInactiveFormatStyle);
+							formatStyle2 = formatStyle.Override(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.aqz(this.selectedFormatStyle);
+						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
 					}
 					RectangleF a = this.a(rectangle);
 					if (formatStyle2 != null)
 					{
-						br = formatStyle2.a(Rectangle.Ceiling(a));
+						br = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
 					}
 					if (br != null)
 					{
@@ -865,7 +865,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (formatStyle2 != null)
 					{
-						formatStyle2.aqy();
+						formatStyle2.ResetCache();
 					}
 				}
 			}
@@ -876,7 +876,7 @@ namespace Janus.Windows.TimeLine
 				// Themed mode adds a light line along the top edge.
 				graphics.DrawLine(SystemPens.ControlLightLight, rectangle.Left, rectangle.Top, rectangle.Right - 1, rectangle.Top);
 			}
-			formatStyle.aqy();
+			formatStyle.ResetCache();
 		}
 		/// <summary>
 		/// Specifies the size of the time slot in the TimeScale.
@@ -1017,7 +1017,7 @@ namespace Janus.Windows.TimeLine
 		}
 		internal void a(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
 		{
-			Brush brush1 = formatStyle.a(this.ForeColor);
+			Brush brush1 = formatStyle.GetForeColorBrush(this.ForeColor);
 			StringFormat format1 = new StringFormat();
 			format1.FormatFlags |= StringFormatFlags.NoWrap;
 			format1.LineAlignment = StringAlignment.Far;

@@ -98,24 +98,24 @@ namespace Janus.Windows.TimeLine
 						currentStyle = workHours.a(backgroundStyle);
 					}
 
-					Brush b = currentStyle.a(rect);
+					Brush b = currentStyle.GetBackColorBrush(rect);
 					if (b != null)
 					{
 						g.FillRectangle(b, rect);
-						currentStyle.aqy();
+						currentStyle.ResetCache();
 					}
 				}
 				else if (Utilities.RangeMatches(range, WorkWeek, WorkStartTime, WorkEndTime))
 				{
 					Rectangle rect = new Rectangle(x, base.h(), itemRenderWidth, clipRectangle.Bottom - base.h());
-					Brush b = style.a(rect);
+					Brush b = style.GetBackColorBrush(rect);
 					if (b != null)
 					{
 						g.FillRectangle(b, rect);
 					}
 				}
 
-				style.aqy();
+				style.ResetCache();
 				x += itemRenderWidth;
 				dateTime1 = dateTime2;
 			}
@@ -134,14 +134,14 @@ namespace Janus.Windows.TimeLine
 				style.BackColor = BackColor;
 			}
 
-			Brush backgroundBrush = style.a(tmp);
+			Brush backgroundBrush = style.GetBackColorBrush(tmp);
 			if (backgroundBrush != null)
 			{
 				g.FillRectangle(backgroundBrush, tmp);
 			}
 
 			tmp = Rectangle.Intersect(decoratorBounds, clipRectangle);
-			style.aqy();
+			style.ResetCache();
 			// The layers are drawn in this order: base colour, background image, working-time
 			// shading, watermark. Each layer paints over the one before it.
 			if (BackgroundImage != null)

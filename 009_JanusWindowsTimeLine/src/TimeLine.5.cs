@@ -97,11 +97,11 @@ namespace Janus.Windows.TimeLine
 
         private void UpdateFormatStyles()
         {
-            upperScaleTiersFormatStyle.a(VisualStyle);
-            lowerScaleTierFormatStyle.a(VisualStyle);
-            groupRowFormatStyle.a(VisualStyle);
-            rowHeadersFormatStyle.a(VisualStyle);
-            selectedFormatStyle.a(VisualStyle);
+            upperScaleTiersFormatStyle.SetVisualStyle(VisualStyle);
+            lowerScaleTierFormatStyle.SetVisualStyle(VisualStyle);
+            groupRowFormatStyle.SetVisualStyle(VisualStyle);
+            rowHeadersFormatStyle.SetVisualStyle(VisualStyle);
+            selectedFormatStyle.SetVisualStyle(VisualStyle);
             if (dropDownCalendar != null)
             {
                 dropDownCalendar.v();
@@ -124,7 +124,7 @@ namespace Janus.Windows.TimeLine
         {
             if (formatStyle.aih != visualStyle)
             {
-                formatStyle.a(visualStyle);
+                formatStyle.SetVisualStyle(visualStyle);
             }
         }
 

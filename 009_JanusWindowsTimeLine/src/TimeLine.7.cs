@@ -754,7 +754,7 @@ namespace Janus.Windows.TimeLine
 			}
 			dt.a(W);
 
-			currentFormatStyle.aqy();
+			currentFormatStyle.ResetCache();
 		}
 
 		/// <summary>
@@ -787,7 +787,7 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle currentStyle = formatStyle;
 			if (!record.FormatStyle.b())
 			{
-				currentStyle = currentStyle.aqz(record.FormatStyle);
+				currentStyle = currentStyle.Override(record.FormatStyle);
 			}
 			TimeLineFormatStyle matchedStyle = currentStyle;
 
@@ -811,19 +811,19 @@ namespace Janus.Windows.TimeLine
 					// from the item's base style, which drops earlier matches.
 					if (condition.AllowMerge)
 					{
-						matchedStyle = matchedStyle.aqz(condition.FormatStyle);
+						matchedStyle = matchedStyle.Override(condition.FormatStyle);
 					}
 					else
 					{
-						matchedStyle = currentStyle.aqz(condition.FormatStyle);
+						matchedStyle = currentStyle.Override(condition.FormatStyle);
 					}
 				}
 
 			}
 			//Compute text width.
-			width += g.MeasureString(text, matchedStyle.ara(Font), 0, stringFormat).Width + 4;
-			matchedStyle.aqy();
-			currentStyle.aqy();
+			width += g.MeasureString(text, matchedStyle.GetStyleFont(Font), 0, stringFormat).Width + 4;
+			matchedStyle.ResetCache();
+			currentStyle.ResetCache();
 			return width;
 		}
 

@@ -73,10 +73,10 @@ namespace Janus.Windows.TimeLine
             System.Drawing.Brush brush = null;
             TimeLineFormatStyle style = new TimeLineFormatStyle(PredefinedStyle.LowerScale);
             style = style.b(this.TimeLine.LowerScaleTierFormatStyle);
-            style = style.aqz(this.TimeLine.BottomTier.FormatStyle);
+            style = style.Override(this.TimeLine.BottomTier.FormatStyle);
             if (grayShading)
             {
-                brush = style.a(bounds);
+                brush = style.GetBackColorBrush(bounds);
                 if ((object)brush != null)
                 {
                     g.FillRectangle(brush, bounds);
@@ -94,7 +94,7 @@ namespace Janus.Windows.TimeLine
                 style.ForeColor = System.Drawing.Color.Black;
             }
             this.TimeLine.a(g, date, bounds, offset, width, false, style);
-            style.aqy();
+            style.ResetCache();
         }
 		#region Methods
         internal void PaintUpperScale(System.Drawing.Graphics g, Timescale tier, System.DateTime date, System.Drawing.Rectangle bounds, System.Drawing.Rectangle clipBounds, ThemedArea area, bool showWeekNumbers, bool isTopTier)
@@ -107,11 +107,11 @@ namespace Janus.Windows.TimeLine
             format.FormatFlags |= System.Drawing.StringFormatFlags.MeasureTrailingSpaces;
             TimeLineFormatStyle style = new TimeLineFormatStyle(PredefinedStyle.UpperScale);
             style = style.b(this.TimeLine.UpperScaleTiersFormatStyle);
-            style = style.aqz(tier.FormatStyle);
+            style = style.Override(tier.FormatStyle);
             System.Drawing.Brush brush = null;
             if (grayShading)
             {
-                brush = style.a(System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds));
+                brush = style.GetBackColorBrush(System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds));
                 if ((object)brush != null)
                 {
                     g.FillRectangle(brush, bounds);
@@ -141,7 +141,7 @@ namespace Janus.Windows.TimeLine
             g.DrawLine(pen, bounds.Left, bounds.Bottom, bounds.Right - 1, bounds.Bottom);
             format.Dispose();
             format = null;
-            style.aqy();
+            style.ResetCache();
         }
         /// <summary>
         /// Paints the tiers from top to bottom inside a clip covering only the scale band, then
@@ -1103,7 +1103,7 @@ namespace Janus.Windows.TimeLine
                 }
             }
             parent.a(rowCount);
-            style.aqy();
+            style.ResetCache();
         }
         /// <summary>
         /// Without a SomePages range every page counts as in range.
@@ -1364,13 +1364,13 @@ namespace Janus.Windows.TimeLine
                                 }
                                 if (condition.AllowMerge)
                                 {
-                                    mergedStyle = mergedStyle.aqz(condition.FormatStyle);
-                                    mergedBarStyle = mergedBarStyle.aqz(condition.ItemsBarFormatStyle);
+                                    mergedStyle = mergedStyle.Override(condition.FormatStyle);
+                                    mergedBarStyle = mergedBarStyle.Override(condition.ItemsBarFormatStyle);
                                 }
                                 else
                                 {
-                                    mergedStyle = style.aqz(condition.FormatStyle);
-                                    mergedBarStyle = itemBarStyle.aqz(condition.ItemsBarFormatStyle);
+                                    mergedStyle = style.Override(condition.FormatStyle);
+                                    mergedBarStyle = itemBarStyle.Override(condition.ItemsBarFormatStyle);
                                 }
                             }
                         }
@@ -1379,11 +1379,11 @@ namespace Janus.Windows.TimeLine
                         // The item's own style is applied over any condition styles.
                         if (item.FormatStyle != null && !item.FormatStyle.c())
                         {
-                            style = style.aqz(item.FormatStyle);
+                            style = style.Override(item.FormatStyle);
                         }
                         if (item.ItemBarFomatStyle != null && !item.ItemBarFomatStyle.c())
                         {
-                            itemBarStyle = itemBarStyle.aqz(item.ItemBarFomatStyle);
+                            itemBarStyle = itemBarStyle.Override(item.ItemBarFomatStyle);
                         }
                         // Monochrome replaces only the text style with black on white. The bar
                         // style is kept.
@@ -1401,14 +1401,14 @@ namespace Janus.Windows.TimeLine
                         {
                             Utilities.DrawRectangleBorder(g, Pens.Black, Utilities.ToRectangle(item.akf));
                         }
-                        style.aqy();
-                        itemBarStyle.aqy();
+                        style.ResetCache();
+                        itemBarStyle.ResetCache();
                     }
                 }
             }
             stringFormat.LineAlignment = StringAlignment.Center;
-            itemStyle.aqy();
-            barStyle.aqy();
+            itemStyle.ResetCache();
+            barStyle.ResetCache();
         }
 
         /// <summary>
@@ -1420,10 +1420,10 @@ namespace Janus.Windows.TimeLine
         {
             Size size = Size.Empty;
             System.Drawing.Rectangle bounds = System.Drawing.Rectangle.Empty;
-            Font headerFont = PageHeaderFormatStyle.ara(PageHeaderFont);
-            Font footerFont = PageFooterFormatStyle.ara(PageFooterFont);
-            System.Drawing.Brush headerBrush = PageHeaderFormatStyle.a(System.Drawing.Color.Black);
-            System.Drawing.Brush footerBrush = PageFooterFormatStyle.a(System.Drawing.Color.Black);
+            Font headerFont = PageHeaderFormatStyle.GetStyleFont(PageHeaderFont);
+            Font footerFont = PageFooterFormatStyle.GetStyleFont(PageFooterFont);
+            System.Drawing.Brush headerBrush = PageHeaderFormatStyle.GetForeColorBrush(System.Drawing.Color.Black);
+            System.Drawing.Brush footerBrush = PageFooterFormatStyle.GetForeColorBrush(System.Drawing.Color.Black);
             if (PageHeaderLeft.Length > 0)
             {
                 string headerLeftText = ReplaceTokens(pageHeaderLeft);
@@ -1470,8 +1470,8 @@ namespace Janus.Windows.TimeLine
                 bounds = new System.Drawing.Rectangle(area.Left + area.Width - size.Width, area.Top + area.Height, size.Width + 1, size.Height + 1);
                 g.DrawString(footerRightText, footerFont, footerBrush, bounds, stringFormat);
             }
-            PageHeaderFormatStyle.aqy();
-            PageFooterFormatStyle.aqy();
+            PageHeaderFormatStyle.ResetCache();
+            PageFooterFormatStyle.ResetCache();
         }
 
         /// <summary>
@@ -1641,7 +1641,7 @@ namespace Janus.Windows.TimeLine
                 System.Windows.Forms.MessageBox.Show(ex.ToString());
             }
 
-            groupStyle.aqy();
+            groupStyle.ResetCache();
         }
 
         /// <summary>
@@ -1664,11 +1664,11 @@ namespace Janus.Windows.TimeLine
             TimeLineFormatStyle style = groupStyle;
             if (!group.FormatStyle.c())
             {
-                style = style.aqz(group.FormatStyle);
+                style = style.Override(group.FormatStyle);
             }
             if (!groupRow.FormatStyle.c())
             {
-                style = style.aqz(groupRow.FormatStyle);
+                style = style.Override(groupRow.FormatStyle);
             }
             System.Drawing.Rectangle textBounds = new Rectangle(left + timeLine.GroupIndent + 5, rowBounds.Top, rowBounds.Width - left + 1, rowHeight);
             System.Drawing.Rectangle imageBounds = textBounds;
@@ -1699,9 +1699,9 @@ namespace Janus.Windows.TimeLine
                 TimeLineFormatStyle parentStyle = groupStyle;
                 if (!parentGroup.FormatStyle.c())
                 {
-                    parentStyle = parentStyle.aqz(parentGroup.FormatStyle);
+                    parentStyle = parentStyle.Override(parentGroup.FormatStyle);
                 }
-                System.Drawing.Brush brush = parentStyle.a(fillBounds);
+                System.Drawing.Brush brush = parentStyle.GetBackColorBrush(fillBounds);
                 if ((object)brush != null)
                 {
                     g.FillRectangle(brush, indentBounds);
@@ -1710,14 +1710,14 @@ namespace Janus.Windows.TimeLine
                 {
                     timeLine.a(g, fillBounds, parentStyle.BackgroundImage, parentStyle.BackgroundImageDrawMode, indentBounds);
                 }
-                parentStyle.aqy();
+                parentStyle.ResetCache();
                 for (int lineIndex = level - 1; lineIndex > 0; lineIndex--)
                 {
                     int lineX = area.Left + lineIndex * timeLine.GroupIndent;
                     g.DrawLine(pen, lineX, top, lineX, top + rowHeight - 1);
                 }
             }
-            System.Drawing.Brush rowBrush = style.a(rowBounds);
+            System.Drawing.Brush rowBrush = style.GetBackColorBrush(rowBounds);
             if (rowBrush != null)
             {
                 g.FillRectangle(rowBrush, rowBounds);
@@ -1750,12 +1750,12 @@ namespace Janus.Windows.TimeLine
                 textBounds.X += imageSize.Width + 2;
             }
 
-            System.Drawing.Brush textBrush = style.a(TimeLine.ForeColor);
+            System.Drawing.Brush textBrush = style.GetForeColorBrush(TimeLine.ForeColor);
             string caption = groupRow.GroupCaption;
             caption = caption.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
             if (caption.Length > 0 && (object)textBrush != null)
             {
-                g.DrawString(caption, style.ara(timeLine.Font), textBrush, textBounds, stringFormat);
+                g.DrawString(caption, style.GetStyleFont(timeLine.Font), textBrush, textBounds, stringFormat);
             }
             if (style.ForeColor.IsEmpty)
             {
@@ -1765,7 +1765,7 @@ namespace Janus.Windows.TimeLine
             {
                 PaintExpandBox(g, expandBounds, style, row.c(), false);
             }
-            style.aqy();
+            style.ResetCache();
         }
 
         /// <summary>
@@ -1798,11 +1798,11 @@ namespace Janus.Windows.TimeLine
             TimeLineFormatStyle style = headerStyle;
             if (!group.FormatStyle.c())
             {
-                style = style.aqz(group.FormatStyle);
+                style = style.Override(group.FormatStyle);
             }
             if (!groupRow.FormatStyle.c())
             {
-                style = style.aqz(groupRow.FormatStyle);
+                style = style.Override(groupRow.FormatStyle);
             }
             System.Drawing.Rectangle contentBounds = new Rectangle(headerBounds.Left + expandWidth, top, headerBounds.Width - expandWidth, rowHeight);
             System.Drawing.Rectangle textBounds = contentBounds;
@@ -1826,7 +1826,7 @@ namespace Janus.Windows.TimeLine
             System.Drawing.Color backColor;
             if (grayShading)
             {
-                brush = style.a(headerBounds);
+                brush = style.GetBackColorBrush(headerBounds);
                 backColor = style.BackColor;
                 if (!style.BackColorGradient.IsEmpty)
                 {
@@ -1857,12 +1857,12 @@ namespace Janus.Windows.TimeLine
                 textBounds.Width -= (imageSize.Width + 8);
             }
 
-            System.Drawing.Brush textBrush = style.a(timeLine.ForeColor);
+            System.Drawing.Brush textBrush = style.GetForeColorBrush(timeLine.ForeColor);
             string caption = groupRow.GroupCaption;
             caption = caption.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
             if (caption.Length > 0 && (object)textBrush != null)
             {
-                g.DrawString(caption, style.ara(timeLine.Font), textBrush, textBounds, stringFormat);
+                g.DrawString(caption, style.GetStyleFont(timeLine.Font), textBrush, textBounds, stringFormat);
             }
 
             if (timeLine.AllowExpandRowHeader && PrintExpandBox)
