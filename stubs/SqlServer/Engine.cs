@@ -38,6 +38,7 @@ namespace SqlServerStub
         int fetchStatus = -1;
 
         public Engine(TdsWriter output) { o = output; }
+        public Func<bool> Cancelled = () => false;
 
         // ------------------------------------------------------------ databases
         static string PathOf(string name)
@@ -241,6 +242,7 @@ namespace SqlServerStub
                 }
                 o.Done(0xFE, 0, 0, 0);
             }
+            catch (Flow) { }
             catch (Exception e) { Fail(e, f); o.Done(0xFE, 2, 0, 0); }
         }
 
@@ -451,6 +453,7 @@ namespace SqlServerStub
 
         void Run(Stmt s, Frame f)
         {
+            if (Cancelled()) throw new Flow("cancel");
             if (s.Tvfs != null)
                 foreach (var tv in s.Tvfs)
                     CallFunction(tv.Name, tv.Sql.Length == 0 ? new object[0] : tv.Sql.Split('\u0001').Select(x => Eval(x, tv.Vars, f)).ToArray(), f.Depth, tv.OutVar);
@@ -539,6 +542,13 @@ namespace SqlServerStub
                 }
                 case "exec": RunExec(s, f); return;
                 case "cursor": cursors[s.Name] = new Cursor { Decl = s }; return;
+                case "waitfor":
+                {
+                    var at = TimeSpan.Parse(Values.ToText(Eval(s.Sql, s.Vars, f)), System.Globalization.CultureInfo.InvariantCulture);
+                    var wait = s.Name == "DELAY" ? at : at - DateTime.Now.TimeOfDay;
+                    for (var end = DateTime.Now + wait; DateTime.Now < end && !Cancelled(); ) System.Threading.Thread.Sleep(50);
+                    return;
+                }
                 case "open": case "close": case "deallocate": case "fetch":
                 {
                     Cursor c;

@@ -370,7 +370,26 @@ namespace SqlServerStub
         readonly Engine engine;
         readonly TdsWriter output = new TdsWriter();
 
-        public TdsSession(TcpClient c) { client = c; stream = c.GetStream(); engine = new Engine(output); }
+        public TdsSession(TcpClient c) { client = c; stream = c.GetStream(); engine = new Engine(output) { Cancelled = Attention }; }
+
+        bool attention;
+
+        // An attention packet (the client's Cancel) that came in while a request runs: the request stops at its next statement.
+        bool Attention()
+        {
+            if (!attention && client.Available >= 8)
+            {
+                byte type; byte[] data; bool reset;
+                if (ReadMessage(out type, out data, out reset) && type == 0x06) attention = true;
+            }
+            return attention;
+        }
+
+        void Finish(byte final)
+        {
+            if (attention) { output.Done(0xFD, 0x20, 0, 0); attention = false; final = 0xFD; }
+            output.Send(stream, packetSize, final);
+        }
 
         bool ReadMessage(out byte type, out byte[] data, out bool reset)
         {
@@ -473,7 +492,7 @@ namespace SqlServerStub
             int off = SkipHeaders(d);
             string sql = Encoding.Unicode.GetString(d, off, d.Length - off);
             engine.RunBatch(sql);
-            output.Send(stream, packetSize, 0xFD);
+            Finish(0xFD);
         }
 
         void Rpc(byte[] d)
@@ -496,7 +515,7 @@ namespace SqlServerStub
                 engine.RunRpc(name, args);
                 if (r.More) r.U8();
             }
-            output.Send(stream, packetSize, 0xFE);
+            Finish(0xFE);
         }
 
         void Transaction(byte[] d)

@@ -284,6 +284,11 @@ namespace SqlServerStub
                 case "COMMIT": case "ROLLBACK": case "SAVE":
                     p++; if (Accept("TRAN") || Accept("TRANSACTION") || Accept("WORK")) { if (Cur.K == K.Id && !Reserved.Contains(Cur.U ?? "")) p++; }
                     return new Stmt { Kind = "tran", Name = kw };
+                case "WAITFOR":
+                {
+                    p++; if (!Accept("DELAY")) Expect("TIME");
+                    string ty; var s = new Stmt { Kind = "waitfor", Name = t[p - 1].U, Sql = Expr(out ty), Vars = vars }; return s;
+                }
                 case "OPEN": case "CLOSE": case "DEALLOCATE":
                     p++; Accept("GLOBAL"); return new Stmt { Kind = kw.ToLowerInvariant(), Name = Ident().ToLowerInvariant() };
                 case "FETCH":
@@ -311,7 +316,7 @@ namespace SqlServerStub
                 p++;
             }
         }
-        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE OPEN FETCH CLOSE DEALLOCATE".Split(' '));
+        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE OPEN FETCH CLOSE DEALLOCATE WAITFOR".Split(' '));
 
         bool StartsExpr()
         {
