@@ -723,8 +723,7 @@ CREATE TABLE [dbo].[tblCustomAttributes] (
 	[CustomAttributeDateTimeEntered] datetime NULL,
 	[CustomAttributeWhoEnteredUserLogin_FK] varchar(50) NULL,
 	[CustomAttributeDateTimeModified] datetime NULL,
-	[CustomAttributeWhoModifiedUserLogin_FK] varchar(50) NULL,
-	[CustomAttributeFieldUC] int NULL
+	[CustomAttributeWhoModifiedUserLogin_FK] varchar(50) NULL
 )
 GO
 
@@ -1033,8 +1032,7 @@ GO
 
 CREATE TABLE [dbo].[tblDocTemplateCategories] (
 	[DocTemplateCategoryUC] int NOT NULL PRIMARY KEY,
-	[doctemplatecategoryname] varchar(255) NULL,
-	[DocTemplateUC] int NULL
+	[doctemplatecategoryname] varchar(255) NULL
 )
 GO
 
