@@ -37,3 +37,34 @@ Public Class TestDBConnectionTests
         Assert.Equal("Connection to database failed.", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection(False))
     End Sub
 End Class
+
+''' <summary>
+''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the
+''' installed database, reached through the stored settings.
+''' </summary>
+Public Class StandInTests
+    Public Sub New()
+        TestDBConnectionTests.LoadStoredSettings("127.0.0.1," & Environment.GetEnvironmentVariable("SQLSTUB_PORT"), "RealEstate2002")
+    End Sub
+
+    <Fact>
+    Public Sub TestDBConnectionSucceedsFromTheStoredSettings()
+        Assert.Equal("", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection())
+    End Sub
+
+    <Fact>
+    Public Sub PropertyIsWrittenAndReadBack()
+        Dim da As New SYSATRAProperty("TalneVio LLC", "TalneVio")
+        Dim prop As New clsProperty
+        For i As Integer = 1 To clsProperty.NUM_PARTS
+            prop.InitializedPart(i) = False
+        Next
+        prop.PropertyFileAsName = "12 Harbor Street"
+        prop.PropertyNumberBaths = "2.5"
+        da.SaveProperty(prop)
+
+        Dim back As clsProperty = da.GetPropertySimple(CLng(prop.PropertyUC))
+        Assert.Equal("12 Harbor Street", back.PropertyFileAsName)
+        Assert.Equal(2.5, Val(back.PropertyNumberBaths))
+    End Sub
+End Class
