@@ -18,6 +18,9 @@ namespace Janus.Windows.Schedule
 	[DefaultEvent("DatesChanged")]
 	public partial class Calendar : System.Windows.Forms.Control, ISupportInitialize
 	{
+		/// <summary>Where the mouse stands against a drop-down month.</summary>
+		internal enum MonthRelationToMouse { Outside, Inside }
+
 		#region Event Handler.
 
 		private static readonly object CALENDAR_LOCK_CONTEXT = new object();

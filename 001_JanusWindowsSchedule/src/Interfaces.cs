@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
 		void OnDropListHide(bool cancel);
 	}
 
-	internal interface IFilterCondition
+	public interface IFilterCondition
 	{
 		ScheduleFilterCondition FilterCondition { get; }
 	}

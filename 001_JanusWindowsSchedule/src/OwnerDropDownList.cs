@@ -210,7 +210,7 @@ namespace Janus.Windows.Schedule
       Cursor = Cursors.Arrow;
       Visible = false;
       this.dropForm = new JNSAM();
-      this.dropForm.vg = new JNSU(this.UnDrop);
+      this.dropForm._CloseDropDown = new JNSU(this.UnDrop);
       this.dropOwner = owner;
       this.dropForm.Controls.Add((Control) this);
       Location = new Point(0, 0);

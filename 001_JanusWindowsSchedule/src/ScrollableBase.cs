@@ -3,7 +3,7 @@ using System.Drawing;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing.Design;
-using JNU = Janus.Windows.Schedule.EditControls.JNSAU;
+using JNU = Janus.Windows.Schedule.JNSAU;
 
 namespace Janus.Windows.Schedule
 {

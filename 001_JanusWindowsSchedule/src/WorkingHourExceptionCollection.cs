@@ -27,6 +27,18 @@ namespace Janus.Windows.Schedule
 			get { return false; }
 		}
 
+		void Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Deserialize(Janus.Windows.Common.Layouts.JanusLayoutReader info)
+		{
+			// Reads back what Serialize writes; a range bound that was not written stays MinValue.
+			this.m_key = (string)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "Key", typeof(string), String.Empty);
+			this.m_dateRange = new DateRange(
+				(DateTime)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "DateRangeStart", typeof(DateTime), DateTime.MinValue),
+				(DateTime)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "DateRangeEnd", typeof(DateTime), DateTime.MinValue));
+			info.DeserializeObject("axu", this.m_hourRange);
+			string tagType = (string)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "TagSerializableType", typeof(string), null);
+			this.m_tag = Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "Tag", tagType == null ? typeof(string) : Type.GetType(tagType), null);
+		}
+
 		void Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Serialize(Janus.Windows.Common.Layouts.JanusLayoutWriter info)
 		{
 			// Only non-default values are written. A range bound equal to DateTime.MinValue is
