@@ -179,7 +179,12 @@ namespace SqlServerStub
         void Fail(Exception e, Frame f)
         {
             if (Environment.GetEnvironmentVariable("SQLSTUB_DEBUG") != null) Console.Error.WriteLine(e);
-            var se = e as SqlError ?? new SqlError(e is SqliteException ? 50000 : 50000, e is SqliteException ? Sqlite((SqliteException)e) : e.Message);
+            var se = e as SqlError ?? new SqlError(50000, e is SqliteException ? Sqlite((SqliteException)e) : e.Message);
+            if (e is SqliteException)
+            {
+                string m = se.Message;
+                se.Number = m.StartsWith("Invalid object name") ? 208 : m.StartsWith("Invalid column name") ? 207 : m.StartsWith("Violation of") ? 2627 : m.StartsWith("Cannot insert the value NULL") ? 515 : 50000;
+            }
             error = se.Number; errorMessage = se.Message;
             o.Message(true, se.Number, se.State, se.Class, se.Message, f.Proc, 1);
             o.Done(f.InProc ? (byte)0xFF : (byte)0xFD, 2, 0, 0);
@@ -601,7 +606,7 @@ namespace SqlServerStub
                     return;
                 case "unsupported": throw new SqlError(40000, "CREATE TRIGGER is not supported by this server.");
                 case "drop": Drop(s); return;
-                case "altercolumn": AlterColumn(s.Name, s.Name2, s.Text); return;
+                case "altercolumn": AlterColumn(s.Name, s.Name2, s.Text, s.Sql); return;
                 case "createdb":
                     lock (FileLock)
                     {
@@ -681,7 +686,8 @@ namespace SqlServerStub
             colCache.Clear();
         }
 
-        void AlterColumn(string table, string col, string type)
+        /// <summary>ALTER COLUMN (type), ADD DEFAULT ... FOR col (dflt) and ADD PRIMARY KEY (col null, type = the columns): the table is made again.</summary>
+        void AlterColumn(string table, string col, string type, string dflt)
         {
             string sql;
             using (var cmd = conn.CreateCommand())
@@ -690,13 +696,24 @@ namespace SqlServerStub
                 sql = cmd.ExecuteScalar() as string;
             }
             if (sql == null) throw new SqlError(4902, "Cannot find the object \"" + table + "\" because it does not exist or you do not have permissions.");
-            var rx = new System.Text.RegularExpressions.Regex("(\"" + System.Text.RegularExpressions.Regex.Escape(col.Replace("\"", "\"\"")) + "\" )\"[^\"]*\"( COLLATE NOCASE)?", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
-            if (!rx.IsMatch(sql)) throw new SqlError(4924, "ALTER TABLE ALTER COLUMN failed because column '" + col + "' does not exist in table '" + table + "'.");
-            string newSql = rx.Replace(sql, m => m.Groups[1].Value + Parser.Q(type) + (Values.IsTextType(type) ? " COLLATE NOCASE" : ""), 1);
+            string newSql;
+            if (col == null) newSql = sql.Substring(0, sql.LastIndexOf(')')) + (sql.Contains(" INTEGER PRIMARY KEY") ? ", UNIQUE (" : ", PRIMARY KEY (") + type + "))";
+            else
+            {
+                var rx = new System.Text.RegularExpressions.Regex("(\"" + System.Text.RegularExpressions.Regex.Escape(col.Replace("\"", "\"\"")) + "\" )(\"[^\"]*\"|INTEGER PRIMARY KEY AUTOINCREMENT)( COLLATE NOCASE)?", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+                if (!rx.IsMatch(sql)) throw new SqlError(4924, "ALTER TABLE ALTER COLUMN failed because column '" + col + "' does not exist in table '" + table + "'.");
+                newSql = rx.Replace(sql, m => dflt != null ? m.Value + " DEFAULT (" + dflt + ")" : m.Groups[1].Value + Parser.Q(type) + (Values.IsTextType(type) ? " COLLATE NOCASE" : ""), 1);
+            }
             string tmp = "__alter_" + table;
             int at = newSql.IndexOf('(');
-            NonQuery("PRAGMA foreign_keys=OFF; BEGIN; CREATE TABLE " + Parser.Q(tmp) + " " + newSql.Substring(at) + "; INSERT INTO " + Parser.Q(tmp) + " SELECT * FROM " + Parser.Q(table) +
-                "; DROP TABLE " + Parser.Q(table) + "; ALTER TABLE " + Parser.Q(tmp) + " RENAME TO " + Parser.Q(table) + "; COMMIT;", null);
+            var indexes = new List<string>();
+            using (var cmd = conn.CreateCommand())
+            {
+                cmd.CommandText = "SELECT sql FROM sqlite_master WHERE type = 'index' AND tbl_name = $n COLLATE NOCASE AND sql IS NOT NULL"; cmd.Parameters.AddWithValue("$n", table);
+                using (var rd = cmd.ExecuteReader()) while (rd.Read()) indexes.Add(rd.GetString(0) + ";");
+            }
+            NonQuery("SAVEPOINT alter_table; CREATE TABLE " + Parser.Q(tmp) + " " + newSql.Substring(at) + "; INSERT INTO " + Parser.Q(tmp) + " SELECT * FROM " + Parser.Q(table) +
+                "; DROP TABLE " + Parser.Q(table) + "; ALTER TABLE " + Parser.Q(tmp) + " RENAME TO " + Parser.Q(table) + "; " + string.Concat(indexes) + " RELEASE alter_table;", null);
             colCache.Clear();
         }
 

@@ -566,7 +566,7 @@ namespace SqlServerStub
                         continue;
                     }
                     if (Accept("CONSTRAINT")) { Ident(); continue; }
-                    if (Accept("DEFAULT")) { string ty; var e = Primary(out ty); extra.Append(" DEFAULT (" + e + ")"); continue; }
+                    if (Accept("DEFAULT")) { string ty; var e = Unary(out ty); extra.Append(" DEFAULT (" + e + ")"); continue; }
                     if (Accept("PRIMARY")) { Expect("KEY"); Accept("CLUSTERED"); Accept("NONCLUSTERED"); pk.Add(name); SkipOnClauses(); continue; }
                     if (Accept("UNIQUE")) { Accept("CLUSTERED"); Accept("NONCLUSTERED"); uniques.Add(Q(name)); continue; }
                     if (Accept("COLLATE")) { Ident(); continue; }
@@ -606,11 +606,26 @@ namespace SqlServerStub
         {
             string tb = TableNameRaw(out bool temp);
             var s = new Stmt { Kind = "block", Body = new List<Stmt>() };
+            if (Accept("WITH")) { if (!Accept("CHECK")) Expect("NOCHECK"); }
             if (Accept("ADD"))
             {
                 do
                 {
-                    if (Is("CONSTRAINT") || Is("PRIMARY") || Is("FOREIGN") || Is("UNIQUE") || Is("CHECK") || Is("DEFAULT"))
+                    if (Accept("CONSTRAINT")) Ident();
+                    if (Accept("DEFAULT"))
+                    {
+                        string ty; var e = Unary(out ty); Expect("FOR");
+                        s.Body.Add(new Stmt { Kind = "altercolumn", Name = tb, Name2 = Ident(), Sql = e }); continue;
+                    }
+                    if (Is("PRIMARY") || Is("UNIQUE"))
+                    {
+                        bool pk = Accept("PRIMARY"); if (pk) Expect("KEY"); else p++; Accept("CLUSTERED"); Accept("NONCLUSTERED");
+                        ExpectOp("("); var cols = new List<string>(); do { cols.Add(Q(Ident())); Accept("ASC"); Accept("DESC"); } while (AcceptOp(",")); ExpectOp(")"); SkipOnClauses();
+                        s.Body.Add(pk ? new Stmt { Kind = "altercolumn", Name = tb, Text = string.Join(", ", cols) }
+                            : new Stmt { Kind = "sql", Sql = "CREATE UNIQUE INDEX IF NOT EXISTS " + Q(tb + ".uq" + (++tvfCount)) + " ON " + Q(tb) + " (" + string.Join(", ", cols) + ")" });
+                        continue;
+                    }
+                    if (Is("FOREIGN") || Is("CHECK") || Is("WITH") || Is("NOCHECK"))
                     {
                         int d = 0; while (Cur.K != K.End) { if (IsOp("(")) d++; else if (IsOp(")")) d--; else if (d == 0 && (IsOp(",") || (Cur.U != null && StatementStart.Contains(Cur.U)))) break; p++; }
                         continue;
