@@ -682,9 +682,9 @@ namespace Janus.Windows.TimeLine
 
 					// Remembers which grid position was pressed, so the month picked from the list
 					// can be placed back at that position.
-					this.pressedMonthIndex = day.a();
+					this.pressedMonthIndex = day.Index;
 
-					rrt = day.a();
+					rrt = day.Bounds;
 					rrt.Width -= this.borderSize.Width / 2;
 					rrt.Inflate(-12,-1);
 
@@ -697,7 +697,7 @@ namespace Janus.Windows.TimeLine
 					monthDropDown.Font = this.Font;
 					
 					// The month list starts at the first day of the pressed month.
-					monthDropDown.a((object)new DateTime(day.c(), day.b(),1));
+					monthDropDown.a((object)new DateTime(day.Year, day.Month,1));
 
 					monthDropDown.tt = this.selectedFormatStyle;
 					if ( this.CurrentVisualStyle == VisualStyle.Office2003 )
@@ -723,9 +723,9 @@ namespace Janus.Windows.TimeLine
 				}
 
 				CalendarDay dayInfo = this.GetDayInfoAt( e.X, e.Y, true );
-				if  ( dayInfo != null && dayInfo.b() )
+				if  ( dayInfo != null && dayInfo.IsValidDay )
 				{
-					this.CurrentDate = dayInfo.a();
+					this.CurrentDate = dayInfo.ActualDay;
 				}
 				this.PressedButton = GetButtonAt( e.X, e.Y );
 
@@ -761,8 +761,8 @@ namespace Janus.Windows.TimeLine
 
 				// The cell is found by integer division by the size of one month block. For
 				// example, with 180-pixel-wide blocks, x = 200 gives column 1.
-				row = y / this.sampleMonth.a().Height;
-				col = x / this.sampleMonth.a().Width;
+				row = y / this.sampleMonth.Bounds.Height;
+				col = x / this.sampleMonth.Bounds.Width;
 
 				// Points to the right of or below the grid give null. Any exception, such as a
 				// zero-sized block before layout, also gives null.
@@ -771,7 +771,7 @@ namespace Janus.Windows.TimeLine
 
 				italicInfo = this.dtps[row, col];
 
-				t = italicInfo.a( x, y, inner );
+				t = italicInfo.AtXY( x, y, inner );
 			}
 			catch( Exception )
 			{
@@ -863,7 +863,7 @@ namespace Janus.Windows.TimeLine
 				if ( hotMonth != null )
 				{
 					hotMonth.a(false);
-					Invalidate( hotMonth.a() );
+					Invalidate( hotMonth.Bounds );
 				}
 
 				hotMonth = day;
@@ -871,7 +871,7 @@ namespace Janus.Windows.TimeLine
 				if ( hotMonth != null )
 				{
 					hotMonth.a(true);
-					Invalidate( hotMonth.a() );
+					Invalidate( hotMonth.Bounds );
 				}
 			}
 		}
@@ -883,7 +883,7 @@ namespace Janus.Windows.TimeLine
 				if ( pressedMonth != null )
 				{
 					pressedMonth.b(false);
-					Invalidate( pressedMonth.a() );
+					Invalidate( pressedMonth.Bounds );
 				}
 
 				pressedMonth = day;
@@ -891,7 +891,7 @@ namespace Janus.Windows.TimeLine
 				if ( pressedMonth != null )
 				{
 					pressedMonth.b(true);
-					Invalidate( pressedMonth.a() );
+					Invalidate( pressedMonth.Bounds );
 				}
 			}
 		}
@@ -946,11 +946,11 @@ namespace Janus.Windows.TimeLine
 
 					CalendarMonth italicInfo = dtps[row, 0];
 
-					left = italicInfo.a().Left;
+					left = italicInfo.Bounds.Left;
 
 					italicInfo = dtps[row, this.columns - 1];
 
-					rect = new Rectangle(left, italicInfo.a().Top, italicInfo.a().Right - left, italicInfo.a().Height);
+					rect = new Rectangle(left, italicInfo.Bounds.Top, italicInfo.Bounds.Right - left, italicInfo.Bounds.Height);
 
 					if (!this.IsThemed)
 					{
@@ -974,7 +974,7 @@ namespace Janus.Windows.TimeLine
 					{
 						italicInfo = dtps[row, col];
 
-						Rectangle dayRect = new Rectangle(italicInfo.b().Left, italicInfo.a().Bottom, italicInfo.a().Width, italicInfo.a().Height);
+						Rectangle dayRect = new Rectangle(italicInfo.b().Left, italicInfo.Bounds.Bottom, italicInfo.Bounds.Width, italicInfo.Bounds.Height);
 
 						bgBrush = this.GetBackBrush(italicInfo, dayRect, daysBackStyle);
 
@@ -989,7 +989,7 @@ namespace Janus.Windows.TimeLine
 							{
 
 								System.Drawing.SolidBrush solidBrush4 = new System.Drawing.SolidBrush(this.helper.j);
-								Rectangle rrt2 = italicInfo.a();
+								Rectangle rrt2 = italicInfo.Bounds;
 								// With several columns, header fills are narrowed by one pixel,
 								// and shifted after the first column, so a gap separates adjacent
 								// headers.
@@ -1008,7 +1008,7 @@ namespace Janus.Windows.TimeLine
 							}
 							else
 							{
-								Rectangle rrt2 = italicInfo.a();
+								Rectangle rrt2 = italicInfo.Bounds;
 								// The style brush is created one pixel taller than the rectangle
 								// it fills, which keeps a gradient from ending exactly at the
 								// edge.
@@ -1033,7 +1033,7 @@ namespace Janus.Windows.TimeLine
 						}
 						else
 						{
-							this.DrawDataText(g, italicInfo.a(), italicInfo, headingStyle, italicInfo.a());
+							this.DrawDataText(g, italicInfo.Bounds, italicInfo, headingStyle, italicInfo.a());
 						}
 
 						if (row == 0)
@@ -1042,7 +1042,7 @@ namespace Janus.Windows.TimeLine
 							this.DrawHeaderArrow(g, 1, arrowRects[1], headingStyle);
 						}
 
-						this.DataInRect(g, italicInfo, italicInfo.a(), headingStyle);
+						this.DataInRect(g, italicInfo, italicInfo.Bounds, headingStyle);
 						this.DayInRect(g, italicInfo);
 
 					}
@@ -1165,7 +1165,7 @@ namespace Janus.Windows.TimeLine
 				for (int col = 0; col < this.columns; col++)
 				{
 					CalendarMonth italicInfo = this.dtps[row, col];
-					Rectangle headerRect = italicInfo.a();
+					Rectangle headerRect = italicInfo.Bounds;
 					if ( inner )
 					{
 						headerRect.Inflate(-12, -1);
@@ -1236,13 +1236,13 @@ namespace Janus.Windows.TimeLine
 			// Precedence: selected, then trailing, then normal weekday style.
 			if ( isSelected )
 			{
-				return selectdStyle.GetBackColorBrush(info.a());
+				return selectdStyle.GetBackColorBrush(info.Rectangle);
 			}
-			if (info.a())
+			if (info.IsOverFlow)
 			{
-				return trailingStyle.GetBackColorBrush(info.a());
+				return trailingStyle.GetBackColorBrush(info.Rectangle);
 			}
-				return	weekDay.GetBackColorBrush(info.a());
+				return	weekDay.GetBackColorBrush(info.Rectangle);
 		}
 
 		private Font GetDayFont(CalendarDay info, TimeLineFormatStyle weekDay, TimeLineFormatStyle selectdStyle, TimeLineFormatStyle trailingStyle, bool isSelected )
@@ -1252,7 +1252,7 @@ namespace Janus.Windows.TimeLine
 			{
 				font = selectdStyle.GetStyleFont(base.Font);
 			}
-			else if (info.a())
+			else if (info.IsOverFlow)
 			{
 				font = trailingStyle.GetStyleFont(base.Font);
 			}
@@ -1267,7 +1267,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Dates that are not valid (outside the limits) are always drawn in GrayText, whatever
 			// their state.
-			if (!info.b())
+			if (!info.IsValidDay)
 			{
 				return new SolidBrush(SystemColors.GrayText);
 
@@ -1276,7 +1276,7 @@ namespace Janus.Windows.TimeLine
 			{
 				return selectdStyle.GetForeColorBrush(ForeColor);
 			}
-			if (info.a())
+			if (info.IsOverFlow)
 			{
 				return trailingStyle.GetForeColorBrush(ForeColor);
 			}
@@ -1312,8 +1312,8 @@ namespace Janus.Windows.TimeLine
 			{
 				// First draws the seven weekday headings with a grid line under each, then the 6x7
 				// grid of days.
-				CalendarDay info2 = info.aqc(num3);
-				Rectangle headerRect = info2.a();
+				CalendarDay info2 = info.AtDay(num3);
+				Rectangle headerRect = info2.Rectangle;
 				headerRect.Height = headerRect.Height-1;
 				g.DrawLine(gridPen, headerRect.Left, headerRect.Bottom, headerRect.Right, headerRect.Bottom);
 				Brush brush2 = style4.GetBackColorBrush(headerRect);
@@ -1335,8 +1335,8 @@ namespace Janus.Windows.TimeLine
 				{
 					// A day is selected only when it matches currentDate and the date has not been
 					// cleared.
-					CalendarDay dayInfo = info.a(more, index);
-					if (dayInfo.a() == this.currentDate && !this.dateCleared)
+					CalendarDay dayInfo = info.AtPosition(more, index);
+					if (dayInfo.ActualDay == this.currentDate && !this.dateCleared)
 					{
 						isSelected = true;
 					}
@@ -1357,16 +1357,16 @@ namespace Janus.Windows.TimeLine
 						brush = this.GetDayBrush(dayInfo, df7, df1, df2, isSelected);
 						textBrush = this.GetTextBrush(dayInfo, df7, df1, df2, isSelected);
 					}
-					Rectangle bounds = dayInfo.a();
+					Rectangle bounds = dayInfo.Rectangle;
 					if (brush != null)
 					{
 						g.FillRectangle(brush, bounds);
 					}
 					RectangleF textRect = bounds;
-					if (dayInfo.c())
+					if (dayInfo.IsValidTime)
 					{
 						Font font3;
-						if (dayInfo.d())
+						if (dayInfo.HasEnterTime)
 						{
 							font3 = this.GetDayFont(dayInfo, df7, df1, df2, isSelected);
 							// The bolded font is created for this one cell and disposed right
@@ -1379,14 +1379,14 @@ namespace Janus.Windows.TimeLine
 						}
 						if (textBrush != null)
 						{
-							g.DrawString(dayInfo.a(), font3, textBrush, textRect, drawFormat);
+							g.DrawString(dayInfo.Display, font3, textBrush, textRect, drawFormat);
 						}
-						if (dayInfo.d())
+						if (dayInfo.HasEnterTime)
 						{
 							font3.Dispose();
 							font3 = null;
 						}
-						if (this.todayRect && dayInfo.a() == DateTime.Today)
+						if (this.todayRect && dayInfo.ActualDay == DateTime.Today)
 						{
 							Pen pen = new Pen(this.todayRectColor);
 							// Width-1 and Height-1 keep the frame for today inside the cell
@@ -1411,17 +1411,17 @@ namespace Janus.Windows.TimeLine
 					// Alignment is switched to Near just for the week number and restored below,
 					// because the same StringFormat is reused for the day cells.
 					drawFormat.Alignment = StringAlignment.Near;
-					CalendarDay info4 = info.a(more, 6);
+					CalendarDay info4 = info.AtPosition(more, 6);
 					// The week number is taken from the row's last cell. If that cell is not valid
 					// (a row holding only leading days), the first cell is used instead.
-					if (!info4.c())
+					if (!info4.IsValidTime)
 					{
-						info4 = info.a(more, 0);
+						info4 = info.AtPosition(more, 0);
 					}
-					if (info4.c())
+					if (info4.IsValidTime)
 					{
-						int weekOfYear = currentInfo.Calendar.GetWeekOfYear(info4.a(), this.WeekRule, day);
-						RectangleF ef9 = info4.a();
+						int weekOfYear = currentInfo.Calendar.GetWeekOfYear(info4.ActualDay, this.WeekRule, day);
+						RectangleF ef9 = info4.Rectangle;
 						ef9.X = info.b().X;
 						if (this.dayHeaderBrush != null)
 						{
@@ -1429,18 +1429,18 @@ namespace Janus.Windows.TimeLine
 						}
 						// Records how far the vertical separator next to the week numbers is
 						// drawn.
-						lastWeekBottom = info4.a().Bottom - 3;
+						lastWeekBottom = info4.Rectangle.Bottom - 3;
 					}
 					else
 					{
-						lastWeekBottom = info4.a().Top;
+						lastWeekBottom = info4.Rectangle.Top;
 					}
 					drawFormat.Alignment = StringAlignment.Far;
 				}
 			}
 			if (this.weekNumbers)
 			{
-				firstWeekTop = info.aqc(0).a().Bottom;
+				firstWeekTop = info.AtDay(0).a().Bottom;
 				g.DrawLine(this.gridPen, info.b().Right, firstWeekTop, info.b().Right, lastWeekBottom);
 			}
 			df7.ResetCache();
@@ -1645,7 +1645,7 @@ namespace Janus.Windows.TimeLine
 		{
 
 			this.DrawStringFromLeft(g, 
-				italicInfo.a(), 
+				italicInfo.Bounds, 
 				style.GetStyleFont(this.HeaderFont), 
 				style.GetForeColorBrush(ForeColor), 
 				rect, 
@@ -2060,7 +2060,7 @@ namespace Janus.Windows.TimeLine
 				{
 					cs = dtps[Row,Column];
 					cs.b(day.Month);
-					cs.c(day.Year);							
+					cs.Year = day.Year;							
 					cs.a(maxDate);
 					cs.b(minDate);
 					
@@ -2079,7 +2079,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// The displayed range spans from the first block's start to the last block's end,
 				// including shown trailing days.
-				this.SetDisplayRange(new DateRange( dtps[0,0].a().Start,  dtps[rows-1,columns-1].a().End));
+				this.SetDisplayRange(new DateRange( dtps[0,0].t_range.Start,  dtps[rows-1,columns-1].t_range.End));
 			}
 
 			if (partChange)
@@ -2163,7 +2163,7 @@ namespace Janus.Windows.TimeLine
 					dayInfo = GetDayInfoOf(date);
 					if (dayInfo != null)
 					{
-						dayInfo.d(false);
+						dayInfo.HasEnterTime = false;
 					}
 				}
 				boldedItemDates.Clear();
@@ -2188,7 +2188,7 @@ namespace Janus.Windows.TimeLine
 					dayInfo = GetDayInfoOf(item.StartTime.Date);
 					if (dayInfo != null)
 					{
-						dayInfo.d(true);
+						dayInfo.HasEnterTime = true;
 						boldedItemDates.Add(item.StartTime.Date);
 					}
 					date = date.AddDays(1);
@@ -2284,10 +2284,10 @@ namespace Janus.Windows.TimeLine
 					month = GetDateInfo(date);
 					if (month != null)
 					{
-						dayInfo = month.aqd(date);
+						dayInfo = month.AtTime(date);
 						if (dayInfo != null)
 						{
-							dayInfo.d(true);
+							dayInfo.HasEnterTime = true;
 						}
 					}
 				}
@@ -2301,19 +2301,19 @@ namespace Janus.Windows.TimeLine
 							month = dtps[row, col];
 							// Annual dates are skipped in years where that day does not exist. For
 							// example, 29 Feb is not shown in 2023.
-							if (date.Day > DateTime.DaysInMonth(month.c(), date.Month))
+							if (date.Day > DateTime.DaysInMonth(month.Year, date.Month))
 							{
 								continue;
 							}
-							DateTime yearDate = new DateTime(month.c(), date.Month, date.Day);
+							DateTime yearDate = new DateTime(month.Year, date.Month, date.Day);
 							// Each annual date is projected into the year of every shown month,
 							// and flagged only if it falls inside that month's range.
-							if (yearDate >= month.a().Start && yearDate <= month.a().End)
+							if (yearDate >= month.t_range.Start && yearDate <= month.t_range.End)
 							{
-								dayInfo = month.aqd(yearDate);
+								dayInfo = month.AtTime(yearDate);
 								if (dayInfo != null)
 								{
-									dayInfo.d(true);
+									dayInfo.HasEnterTime = true;
 								}
 							}
 						}
@@ -2348,9 +2348,9 @@ namespace Janus.Windows.TimeLine
 				for (int col = 0; col < columns; col++)
 				{
 					CalendarMonth month = dtps[row, col];
-					if (day >= month.a().Start)
+					if (day >= month.t_range.Start)
 					{
-						if (day <= month.a().End)
+						if (day <= month.t_range.End)
 						{
 							return month;
 						}
@@ -2403,7 +2403,7 @@ namespace Janus.Windows.TimeLine
 
 			if ( info!=null )
 			{
-				return info.a().Date;
+				return info.ActualDay.Date;
 			}
 			
 			return DateTime.MinValue;
@@ -2449,7 +2449,7 @@ namespace Janus.Windows.TimeLine
 
 			if (info!=null)
 			{
-				return info.aqd(day);
+				return info.AtTime(day);
 			}
 			return null;
 		}
@@ -2463,7 +2463,7 @@ namespace Janus.Windows.TimeLine
 
 			if ( info != null )
 			{
-				Invalidate( info.a() );
+				Invalidate( info.Rectangle );
 			}
 		}
 		#endregion
