@@ -460,42 +460,42 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public static string a(Schedule ownerSchedule, object component)
         {
-            string str = Janus.Windows.Schedule.b.a("");
+            string str = global::b.a("");
             if (component is Schedule)
             {
                 Schedule schedule = (Schedule)component;
-                str = Janus.Windows.Schedule.b.a("ᒼᓌᓑᓎᓍᓞᓕᓎᒉᒬᓘᓗᓝᓛᓘᓕ");
+                str = global::b.a("ᒼᓌᓑᓎᓍᓞᓕᓎᒉᒬᓘᓗᓝᓛᓘᓕ");
                 if (((Component)schedule).Site != null)
-                    str = str + Janus.Windows.Schedule.b.a("ᒉᒑ") + ((Component)schedule).Site.Name + Janus.Windows.Schedule.b.a("ᒒ");
+                    str = str + global::b.a("ᒉᒑ") + ((Component)schedule).Site.Name + global::b.a("ᒒ");
             }
             else if (component is ScheduleFieldCollection)
-                str = Janus.Windows.Schedule.b.a("ᒯᓒᓎᓕᓍᓜ");
+                str = global::b.a("ᒯᓒᓎᓕᓍᓜ");
             else if (component is ScheduleAppointmentOwnerCollection)
-                str = Janus.Windows.Schedule.b.a("ᒸᓠᓗᓎᓛᓜ");
+                str = global::b.a("ᒸᓠᓗᓎᓛᓜ");
             else if (component is ScheduleStoredFilterCollection)
-                str = Janus.Windows.Schedule.b.a("ᒼᓝᓘᓛᓎᓍᒯᓒᓕᓝᓎᓛᓜ");
+                str = global::b.a("ᒼᓝᓘᓛᓎᓍᒯᓒᓕᓝᓎᓛᓜ");
             else if (component is ScheduleField)
             {
                 ScheduleField scheduleField = (ScheduleField)component;
-                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)scheduleField.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                str = global::b.a("ᓄ") + (object)scheduleField.Index + global::b.a("ᓆ");
                 if (scheduleField.Key.Length > 0)
-                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + scheduleField.Key + Janus.Windows.Schedule.b.a("ᒐ");
+                    str = str + global::b.a("ᒉᒖᒉᒐ") + scheduleField.Key + global::b.a("ᒐ");
             }
             else if (component is ScheduleAppointmentOwner)
             {
                 ScheduleAppointmentOwner appointmentOwner = (ScheduleAppointmentOwner)component;
-                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)appointmentOwner.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                str = global::b.a("ᓄ") + (object)appointmentOwner.Index + global::b.a("ᓆ");
                 if (appointmentOwner.Key.Length > 0)
-                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + appointmentOwner.Key + Janus.Windows.Schedule.b.a("ᒐ");
+                    str = str + global::b.a("ᒉᒖᒉᒐ") + appointmentOwner.Key + global::b.a("ᒐ");
             }
             else if (component is ScheduleFormatConditionCollection)
-                str = Janus.Windows.Schedule.b.a("ᒯᓘᓛᓖᓊᓝᒬᓘᓗᓍᓒᓝᓒᓘᓗᓜ");
+                str = global::b.a("ᒯᓘᓛᓖᓊᓝᒬᓘᓗᓍᓒᓝᓒᓘᓗᓜ");
             else if (component is ScheduleFormatCondition)
             {
                 ScheduleFormatCondition formatCondition = (ScheduleFormatCondition)component;
-                str = Janus.Windows.Schedule.b.a("ᓄ") + (object)formatCondition.Index + Janus.Windows.Schedule.b.a("ᓆ");
+                str = global::b.a("ᓄ") + (object)formatCondition.Index + global::b.a("ᓆ");
                 if (formatCondition.Key.Length > 0)
-                    str = str + Janus.Windows.Schedule.b.a("ᒉᒖᒉᒐ") + formatCondition.Key + Janus.Windows.Schedule.b.a("ᒐ");
+                    str = str + global::b.a("ᒉᒖᒉᒐ") + formatCondition.Key + global::b.a("ᒐ");
             }
             else if (component is ScheduleFormatStyle)
             {

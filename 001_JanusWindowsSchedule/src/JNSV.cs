@@ -9,26 +9,26 @@ namespace Janus.Windows.Schedule
 	/// Allows to easily determine the location of a certain day in the 
 	/// schedule-display.
 	/// </summary>
-	internal class JNSV
+	internal class CalendarMonth
 	{ 
 		
 		/// <summary>
 		/// Allocates the 7 week entries and a 6x7 grid of day entries once; later layout only
 		/// updates these objects, so the references stay valid for the life of the month.
 		/// </summary>
-		internal JNSV()
+		internal CalendarMonth()
 		{	  
 			int w, d ;
-			_weeks = new JNSW[7] ;
-			_days = new JNSW[6, 7] ;
+			_weeks = new CalendarDay[7] ;
+			_days = new CalendarDay[6, 7] ;
 			for (w=0;w<7;w++)
 			{
-				_weeks[w] = new JNSW();
+				_weeks[w] = new CalendarDay();
 				// The inner loop runs over the 6 rows for each of the 7 weekday columns, filling
 				// every cell of the 6x7 grid.
 				for (d=0;d<6;d++)
 				{
-					_days[d,w] = new JNSW() ;
+					_days[d,w] = new CalendarDay() ;
 				}
 			}
 		}
@@ -44,8 +44,8 @@ namespace Janus.Windows.Schedule
 		private DateTime _firstDisplayedDate ;
 		private Rectangle _bounds ;
 
-		private JNSW[] _weeks ;
-		private JNSW[,] _days ;
+		private CalendarDay[] _weeks ;
+		private CalendarDay[,] _days ;
 		private Size _daySize ;
 		private Rectangle _daysBounds ;
 		private Rectangle _colHeads ;
@@ -138,7 +138,7 @@ set
 		/// the week-entries displayed to the left of the month. They are contiguous and
 		/// displayed vertically for each week of the month.
 		/// </summary>
-		internal JNSW _weekAt(int i)
+		internal CalendarDay _weekAt(int i)
 	{
 		return _weeks[i] ;
 	}
@@ -147,7 +147,7 @@ set
 		/// the list of all days in the month. The list is ordered as rows and columns.
 		/// There are 6 rows; the columns are the days of the week.
 		/// </summary>
-		internal JNSW _DayAt(int x, int y)
+		internal CalendarDay _DayAt(int x, int y)
 	{
 		return _days[x,y] ;
 	}
@@ -204,7 +204,7 @@ set
 		/// </summary>
 		/// <param name="dt">the date to look for</param>
 		/// <returns>either a valid DayEntry or null in case the entry can't be found</returns>
-		internal JNSW _DayContainingDate(DateTime dt)
+		internal CalendarDay _DayContainingDate(DateTime dt)
 	{
 		// Inclusive bounds; dates outside the range return null instead of indexing the grid.
 		if ((dt >= _range.Start) && (dt <= _range.End))
@@ -246,7 +246,7 @@ set
 		/// <param name="y">the distance from the top</param>
 		/// <param name="needsEmptyCell">indicates that non-empty or unavailable cells should not qualify.</param>
 		/// <returns>either null, or a closest-guess DaysEntry</returns>
-		internal JNSW _ClosestDayAt(int x, int y, bool needsEmptyCell)
+		internal CalendarDay _ClosestDayAt(int x, int y, bool needsEmptyCell)
 	{
 		// Any exception restarts the search with the already shifted x and y, so a repeated
 		// failure recurses again.
@@ -255,7 +255,7 @@ set
 
 			int do_row ;
 			int do_col ;
-			JNSW left_top, right_bottom, test ;
+			CalendarDay left_top, right_bottom, test ;
 			int col ;
 	
 			left_top = _days[0,0] ;

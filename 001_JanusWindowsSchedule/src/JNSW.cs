@@ -3,12 +3,12 @@ using System.Drawing;
 
 namespace Janus.Windows.Schedule 
 {
-	internal class JNSW
+	internal class CalendarDay
 	{ 
 		/// <summary>
 		/// Plain layout and state holder for one week entry or one day cell of the month display.
 		/// </summary>
-		internal JNSW()
+		internal CalendarDay()
 		{  }
 		// ==================== Private Members ==================
 		private DateTime _dt ; 

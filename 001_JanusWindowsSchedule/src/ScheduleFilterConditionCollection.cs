@@ -23,7 +23,7 @@ namespace Janus.Windows.Schedule
         {
             for (int i = 0; ; i++)
             {
-                PropertyValue propertyValue = info[StringDecoder.Decode("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ") + i];
+                PropertyValue propertyValue = info[global::b.a("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ") + i];
                 if (propertyValue == null)
                     break;
 
@@ -48,7 +48,7 @@ namespace Janus.Windows.Schedule
             int index = 0;
             foreach (ScheduleFilterCondition condition in this)
             {
-                info.AddValue(StringDecoder.Decode("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ") + index, condition);
+                info.AddValue(global::b.a("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ") + index, condition);
                 index++;
             }
         }
@@ -97,7 +97,7 @@ namespace Janus.Windows.Schedule
                     if (string.Compare(s.Key, key, true) == 0)
                         return s;
 
-                throw new ArgumentOutOfRangeException(StringDecoder.Decode("ᒽᓑᓎᓛᓎᒉᓒᓜᒉᓗᓘᒉᓘᓋᓓᓎᓌᓝᒉᓠᓒᓝᓑᒉᒐ") + key + StringDecoder.Decode("ᒐᒉᓒᓗᒉᓝᓑᓒᓜᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒗ"));
+                throw new ArgumentOutOfRangeException(global::b.a("ᒽᓑᓎᓛᓎᒉᓒᓜᒉᓗᓘᒉᓘᓋᓓᓎᓌᓝᒉᓠᓒᓝᓑᒉᒐ") + key + global::b.a("ᒐᒉᓒᓗᒉᓝᓑᓒᓜᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒗ"));
             }
         }
         void ValidateConditionForCollectionValueChange(object oldValue, object newValue)
@@ -109,7 +109,7 @@ namespace Janus.Windows.Schedule
                 ScheduleFilterCondition c = (ScheduleFilterCondition)newValue;
 
                 if (c.parentCondition != null || c.m_owner != null)
-                    throw new InvalidOperationException(StringDecoder.Decode("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
+                    throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
             }
         }
         /// <summary>
@@ -181,9 +181,9 @@ namespace Janus.Windows.Schedule
             ScheduleFilterCondition c = (ScheduleFilterCondition)value;
             // A condition cannot be nested inside its own collection.
             if (c == m_ownerCondition)
-                throw new InvalidOperationException(StringDecoder.Decode("ᒪᒉᒯᓒᓕᓝᓎᓛᒉᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓌᓊᓗᒉᓋᓎᒉᓒᓝᓜᒉᓘᓠᓗᒉᓙᓊᓛᓎᓗᓝᒗ"));
+                throw new InvalidOperationException(global::b.a("ᒪᒉᒯᓒᓕᓝᓎᓛᒉᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓌᓊᓗᒉᓋᓎᒉᓒᓝᓜᒉᓘᓠᓗᒉᓙᓊᓛᓎᓗᓝᒗ"));
             if (c.m_owner != null || c.parentCondition != null)
-                throw new InvalidOperationException(StringDecoder.Decode("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
+                throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
         }
         void ValidateConditionForAdded(int index, object value)
         {

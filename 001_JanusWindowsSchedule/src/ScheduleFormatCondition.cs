@@ -24,20 +24,20 @@ namespace Janus.Windows.Schedule
         {
             if (Schedule != null)
             {
-                int index = (int)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒯᓒᓎᓕᓍᒲᓗᓍᓎᓡ"), typeof(int), -1);
+                int index = (int)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒯᓒᓎᓕᓍᒲᓗᓍᓎᓡ"), typeof(int), -1);
                 if (index >= 0 && index < Schedule.Fields.Count)
                     m_field = Schedule.Fields[index];
             }
 
-            m_conditionOperator = (ConditionOperator)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒬᓘᓗᓍᓒᓝᓒᓘᓗᒸᓙᓎᓛᓊᓝᓘᓛ"), typeof(ConditionOperator), ConditionOperator.Equal);
-            key = (string)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒴᓎᓢ"), typeof(string), "");
-            m_enabled = (bool)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒮᓗᓊᓋᓕᓎᓍ"), typeof(bool), true);
+            m_conditionOperator = (ConditionOperator)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒬᓘᓗᓍᓒᓝᓒᓘᓗᒸᓙᓎᓛᓊᓝᓘᓛ"), typeof(ConditionOperator), ConditionOperator.Equal);
+            key = (string)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒴᓎᓢ"), typeof(string), "");
+            m_enabled = (bool)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒮᓗᓊᓋᓕᓎᓍ"), typeof(bool), true);
             // Values are read back as strings. SetValues converts them to the field type
             // afterwards.
-            m_value1 = JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒿᓊᓕᓞᓎᒚ"), typeof(string), null);
-            m_value2 = JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒿᓊᓕᓞᓎᒛ"), typeof(string), null);
-            m_borderColor = (Color)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), typeof(Color), Color.Empty);
-            PropertyValue propertyValue = info[StringDecoder.Decode("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ")];
+            m_value1 = JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒿᓊᓕᓞᓎᒚ"), typeof(string), null);
+            m_value2 = JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒿᓊᓕᓞᓎᒛ"), typeof(string), null);
+            m_borderColor = (Color)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), typeof(Color), Color.Empty);
+            PropertyValue propertyValue = info[global::b.a("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ")];
             if (propertyValue != null)
             {
                 m_parentCondition = new ScheduleFilterCondition();
@@ -48,14 +48,14 @@ namespace Janus.Windows.Schedule
             }
             else
                 m_parentCondition = null;
-            m_imageIndex1 = (int)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒚ"), typeof(int), -1);
-            m_imageIndex2 = (int)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒛ"), typeof(int), -1);
-            m_imageIndex3 = (int)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒜ"), typeof(int), -1);
-            m_imageIndex4 = (int)JanusLayoutReader.GetPropertyValue(info, StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒝ"), typeof(int), -1);
+            m_imageIndex1 = (int)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒚ"), typeof(int), -1);
+            m_imageIndex2 = (int)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒛ"), typeof(int), -1);
+            m_imageIndex3 = (int)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒜ"), typeof(int), -1);
+            m_imageIndex4 = (int)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒝ"), typeof(int), -1);
 
             // Style and values are applied last because SetValues needs m_field, which was
             // resolved earlier in this method.
-            info.DeserializeObject(StringDecoder.Decode("ᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), FormatStyle);
+            info.DeserializeObject(global::b.a("ᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), FormatStyle);
             SetValues();
         }
         /// <summary>
@@ -79,31 +79,31 @@ namespace Janus.Windows.Schedule
         void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
         {
             if (m_field != null)
-                info.AddValue(StringDecoder.Decode("ᒯᓒᓎᓕᓍᒲᓗᓍᓎᓡ"), m_field.Index);
+                info.AddValue(global::b.a("ᒯᓒᓎᓕᓍᒲᓗᓍᓎᓡ"), m_field.Index);
             if (m_conditionOperator != ConditionOperator.Equal)
-                info.AddValue(StringDecoder.Decode("ᒬᓘᓗᓍᓒᓝᓒᓘᓗᒸᓙᓎᓛᓊᓝᓘᓛ"), m_conditionOperator);
+                info.AddValue(global::b.a("ᒬᓘᓗᓍᓒᓝᓒᓘᓗᒸᓙᓎᓛᓊᓝᓘᓛ"), m_conditionOperator);
             if (ShouldSerializeFormatStyle())
-                info.AddValue(StringDecoder.Decode("ᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), m_formatStyle);
+                info.AddValue(global::b.a("ᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), m_formatStyle);
             if (!m_borderColor.IsEmpty)
-                info.AddValue(StringDecoder.Decode("ᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), m_borderColor);
+                info.AddValue(global::b.a("ᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), m_borderColor);
             if (key.Length > 0)
-                info.AddValue(StringDecoder.Decode("ᒴᓎᓢ"), key);
+                info.AddValue(global::b.a("ᒴᓎᓢ"), key);
             if (!m_enabled)
-                info.AddValue(StringDecoder.Decode("ᒮᓗᓊᓋᓕᓎᓍ"), m_enabled);
+                info.AddValue(global::b.a("ᒮᓗᓊᓋᓕᓎᓍ"), m_enabled);
             if (m_value1 != null)
-                info.AddValue(StringDecoder.Decode("ᒿᓊᓕᓞᓎᒚ"), m_value1);
+                info.AddValue(global::b.a("ᒿᓊᓕᓞᓎᒚ"), m_value1);
             if (m_value2 != null)
-                info.AddValue(StringDecoder.Decode("ᒿᓊᓕᓞᓎᒛ"), m_value2);
+                info.AddValue(global::b.a("ᒿᓊᓕᓞᓎᒛ"), m_value2);
             if (m_parentCondition != null)
-                info.AddValue(StringDecoder.Decode("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ"), m_parentCondition);
+                info.AddValue(global::b.a("ᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗ"), m_parentCondition);
             if (m_imageIndex1 != -1)
-                info.AddValue(StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒚ"), m_imageIndex1);
+                info.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒚ"), m_imageIndex1);
             if (m_imageIndex2 != -1)
-                info.AddValue(StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒛ"), m_imageIndex2);
+                info.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒛ"), m_imageIndex2);
             if (m_imageIndex3 != -1)
-                info.AddValue(StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒜ"), m_imageIndex3);
+                info.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒜ"), m_imageIndex3);
             if (m_imageIndex4 != -1)
-                info.AddValue(StringDecoder.Decode("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒝ"), m_imageIndex4);
+                info.AddValue(global::b.a("ᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡᒝ"), m_imageIndex4);
         }
 
         internal int m_index = -1;

@@ -109,7 +109,7 @@ namespace Janus.Windows.Schedule
 		private TimeSpan endTimeOject = TimeSpan.Zero;
 		private bool automaticFooter = true;
 		private string datePrintTitle = "";
-		private Font dateHeadingsFont = new Font(StringTable.Get("ᒽᓊᓑᓘᓖᓊ"), 24f);
+		private Font dateHeadingsFont = new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 24f);
 		private string[] calendarDayHeaders = new string[7];
 		private Rectangle headerBounds = Rectangle.Empty;
 		private bool grayShading = true;
@@ -154,8 +154,8 @@ namespace Janus.Windows.Schedule
 			headerCenter = string.Empty;
 			headerLeft = string.Empty;
 			headerRight = string.Empty;
-			scaleFont1 = new Font(StringTable.Get("ᒪᓛᓒᓊᓕ"), 6f);
-			scaleFont2 = new Font(StringTable.Get("ᒪᓛᓒᓊᓕ"), 6f, FontStyle.Bold);
+			scaleFont1 = new Font(global::b.a("ᒪᓛᓒᓊᓕ"), 6f);
+			scaleFont2 = new Font(global::b.a("ᒪᓛᓒᓊᓕ"), 6f, FontStyle.Bold);
 			InitializeComponent();
 		}
 
@@ -183,14 +183,14 @@ namespace Janus.Windows.Schedule
 		{
 			string formattedString = hf;
 			if(schedule.TimeFormat == TimeFormat.Automatic)
-				formattedString = formattedString.Replace(StringTable.Get("ᓄᒽᓒᓖᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Now.ToShortTimeString());
+				formattedString = formattedString.Replace(global::b.a("ᓄᒽᓒᓖᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Now.ToShortTimeString());
 			else
-				formattedString = formattedString.Replace(StringTable.Get("ᓄᒽᓒᓖᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Now.ToString(StringTable.Get("ᒎᒱᒣᓖᓖ"))); 
+				formattedString = formattedString.Replace(global::b.a("ᓄᒽᓒᓖᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Now.ToString(global::b.a("ᒎᒱᒣᓖᓖ"))); 
 		
-			formattedString = formattedString.Replace(StringTable.Get("ᓄᒹᓊᓐᓎᒉᒌᓆ"), page.ToString());
-			formattedString = formattedString.Replace(StringTable.Get("ᓄᒽᓘᓝᓊᓕᒉᒹᓊᓐᓎᓜᓆ"), totalPages.ToString());
-			formattedString = formattedString.Replace(StringTable.Get("ᓄᒭᓊᓝᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Today.ToShortDateString());
-			formattedString = formattedString.Replace(StringTable.Get("ᓄᒾᓜᓎᓛᒉᒷᓊᓖᓎᓆ"), SystemInformation.UserName);
+			formattedString = formattedString.Replace(global::b.a("ᓄᒹᓊᓐᓎᒉᒌᓆ"), page.ToString());
+			formattedString = formattedString.Replace(global::b.a("ᓄᒽᓘᓝᓊᓕᒉᒹᓊᓐᓎᓜᓆ"), totalPages.ToString());
+			formattedString = formattedString.Replace(global::b.a("ᓄᒭᓊᓝᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Today.ToShortDateString());
+			formattedString = formattedString.Replace(global::b.a("ᓄᒾᓜᓎᓛᒉᒷᓊᓖᓎᓆ"), SystemInformation.UserName);
 
 			return formattedString;
 		}
@@ -614,14 +614,14 @@ namespace Janus.Windows.Schedule
 		public bool ShouldSerializeDateHeadingsFont()
 		{
 			// A new font is created for the comparison each time and is not disposed.
-			return !(dateHeadingsFont.Equals(new Font(StringTable.Get("ᒽᓊᓑᓘᓖᓊ"), 24f)));
+			return !(dateHeadingsFont.Equals(new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 24f)));
 		}
 		/// <summary>
 		/// Resets the value of the <see cref="SchedulePrintDocument.DateHeadingsFont"/> property.
 		/// </summary>
 		public void ResetDateHeadingsFont()
 		{
-			dateHeadingsFont = new Font(StringTable.Get("ᒽᓊᓑᓘᓖᓊ"), 24f);
+			dateHeadingsFont = new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 24f);
 		}
 		#endregion
 		private DayOfWeek GetDayOfWeek(ScheduleDayOfWeek scheduledDayOfWeek)
@@ -678,11 +678,11 @@ namespace Janus.Windows.Schedule
 			{
 				calendar = new MiniCalendar();
 
-				SizeF size = g.MeasureString(StringTable.Get("ᒡᒡ"), this.scaleFont1);
+				SizeF size = g.MeasureString(global::b.a("ᒡᒡ"), this.scaleFont1);
 				Size daySize = new Size((int)size.Width, (int)size.Height);
 				int i;
 				int columnHeaderHeight = daySize.Height + 6;
-				size = g.MeasureString(StringTable.Get("ᒡᒡ"), this.scaleFont2);
+				size = g.MeasureString(global::b.a("ᒡᒡ"), this.scaleFont2);
 				daySize = new Size((int)size.Width, (int)size.Height);
 				int dayWidth = daySize.Width + 2; //2 pixel internal border - 1 on each side.
 				int headerHeight = daySize.Height + 3;
@@ -1209,13 +1209,13 @@ namespace Janus.Windows.Schedule
 			{
 				// 250 units at the right are left free for the mini calendars.
 				headerRect.Width = printBounds.Width - 250;
-				string firstLine = schedule.Dates[0].ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓍᓍ"), Application.CurrentCulture);
+				string firstLine = schedule.Dates[0].ToString(global::b.a("ᒶᒶᒶᒶᒉᓍᓍ"), Application.CurrentCulture);
 				string secondLine;
 				CultureInfo cultureInfo = CultureInfo.CurrentCulture;
 				if(schedule.Dates.Count > 1)
 				{
-					firstLine += StringTable.Get("ᒉᒖ");
-					secondLine = schedule.Dates[schedule.Dates.Count - 1].ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓍᓍ"), Application.CurrentCulture);
+					firstLine += global::b.a("ᒉᒖ");
+					secondLine = schedule.Dates[schedule.Dates.Count - 1].ToString(global::b.a("ᒶᒶᒶᒶᒉᓍᓍ"), Application.CurrentCulture);
 				}
 				else
 					secondLine = cultureInfo.DateTimeFormat.GetDayName(schedule.Dates[0].DayOfWeek);
@@ -1242,14 +1242,14 @@ namespace Janus.Windows.Schedule
 			DateTime firstDate = schedule.Dates[0];
 			DateTime lastDate = schedule.Dates[schedule.Dates.Count - 1];
 			if(lastDate.Month == firstDate.Month)
-				return firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+				return firstDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 			switch(monthViewHeaderNaming)
 			{
 				case MonthViewHeaderNaming.Range:
 					if(lastDate.Month != firstDate.Month)
-						headerText = firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶ"), Application.CurrentCulture) + StringTable.Get("ᒖ") + lastDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = firstDate.ToString(global::b.a("ᒶᒶᒶᒶ"), Application.CurrentCulture) + global::b.a("ᒖ") + lastDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					else
-						headerText = firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = firstDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					break;
 				case MonthViewHeaderNaming.MainMonth:
 					int dayCount = schedule.Dates.Count;
@@ -1258,21 +1258,21 @@ namespace Janus.Windows.Schedule
 					// month is used.
 					int daysInFirstMonth = DateTime.DaysInMonth(firstDate.Year, firstDate.Month) - schedule.Dates[0].Day;
 					if(dayCount - daysInFirstMonth > daysInFirstMonth)
-						headerText = lastDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = lastDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					else
-						headerText = firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = firstDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					break;
 				default:
 					lastDate = lastDate.AddDays(1);
 					if(firstDate.Day == 1)
-						return firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						return firstDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					DateTime nextMonth = firstDate.AddMonths(1);
 					if(nextMonth.Month != lastDate.Month)
-						return nextMonth.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						return nextMonth.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					if(lastDate.Month != firstDate.Month)
-						headerText = firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶ"), Application.CurrentCulture) + StringTable.Get("ᒖ") + lastDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = firstDate.ToString(global::b.a("ᒶᒶᒶᒶ"), Application.CurrentCulture) + global::b.a("ᒖ") + lastDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					else
-						headerText = firstDate.ToString(StringTable.Get("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
+						headerText = firstDate.ToString(global::b.a("ᒶᒶᒶᒶᒉᓢᓢᓢᓢ"), Application.CurrentCulture);
 					break;
 			}
 			return headerText;
@@ -1571,15 +1571,15 @@ namespace Janus.Windows.Schedule
 			CultureInfo cultureInfo = CultureInfo.CurrentCulture;
 			string am = cultureInfo.DateTimeFormat.AMDesignator;
 			if(am == "")
-				am = StringTable.Get("ᒙᒙ");
+				am = global::b.a("ᒙᒙ");
 
 			// The AM text width is added so hour labels have room for the designator column.
 			int amWidth = (int)g.MeasureString(am, this.DayFont, 0).Width + 2;
 			int timeNavigatorWidth = 0;
 			if(interval != Interval.SixtyMinutes)
-				timeNavigatorWidth = (int)g.MeasureString(StringTable.Get("ᒚᒛ"), timeNavigatorFont, 0, format).Width + amWidth;
+				timeNavigatorWidth = (int)g.MeasureString(global::b.a("ᒚᒛ"), timeNavigatorFont, 0, format).Width + amWidth;
 			else
-				timeNavigatorWidth = (int)g.MeasureString(StringTable.Get("ᒚᒛᒣ"), timeNavigatorFont, 0, format).Width + amWidth;
+				timeNavigatorWidth = (int)g.MeasureString(global::b.a("ᒚᒛᒣ"), timeNavigatorFont, 0, format).Width + amWidth;
 			format.Dispose();
 			format = null;
 			timeNavigatorLeft = printBounds.Left + timeNavigatorWidth + 10;
@@ -1730,7 +1730,7 @@ namespace Janus.Windows.Schedule
 			foreach(DayHeader header in dayHeaders)
 			{
 				if(compressWeekEndsActive && header.GetDayOfWeek() == DayOfWeek.Saturday)
-					dayName = string.Concat(formatInfo.GetDayName(header.GetDayOfWeek()), StringTable.Get("ᒘ"), formatInfo.GetDayName(DayOfWeek.Sunday));
+					dayName = string.Concat(formatInfo.GetDayName(header.GetDayOfWeek()), global::b.a("ᒘ"), formatInfo.GetDayName(DayOfWeek.Sunday));
 				else
 					dayName = formatInfo.GetDayName(header.GetDayOfWeek());
 				SizeF size = g.MeasureString(dayName, ResolveDayFont(), 0);
@@ -1747,7 +1747,7 @@ namespace Janus.Windows.Schedule
 				foreach(DayHeader shortHeader in dayHeaders)
 				{
 					if(compressWeekEndsActive && shortHeader.GetDayOfWeek() == DayOfWeek.Saturday)
-						dayName = string.Concat(formatInfo.GetAbbreviatedDayName(shortHeader.GetDayOfWeek()), StringTable.Get("ᒘ"), formatInfo.GetAbbreviatedDayName(DayOfWeek.Sunday));
+						dayName = string.Concat(formatInfo.GetAbbreviatedDayName(shortHeader.GetDayOfWeek()), global::b.a("ᒘ"), formatInfo.GetAbbreviatedDayName(DayOfWeek.Sunday));
 					else
 						dayName = formatInfo.GetAbbreviatedDayName(shortHeader.GetDayOfWeek());
 					shortHeader.SetText(dayName);
@@ -1837,7 +1837,7 @@ namespace Janus.Windows.Schedule
 			CultureInfo cultureInfo = CultureInfo.CurrentCulture;
 			string am = cultureInfo.DateTimeFormat.AMDesignator;
 			if(am == "")
-				am = StringTable.Get("ᒙᒙ");
+				am = global::b.a("ᒙᒙ");
 			if(grayShading && !tnStyle.BackColor.IsEmpty)
 				appPen = new Pen(ControlPaint.Dark(tnStyle.BackColor, 0));
 			else
@@ -1845,9 +1845,9 @@ namespace Janus.Windows.Schedule
 			int amWidth = (int)g.MeasureString(am, DayFont, 0).Width + 2;
 			int timeNavigatorWidth;
 			if(interval == Interval.SixtyMinutes)
-				timeNavigatorWidth = (int)g.MeasureString(StringTable.Get("ᒚᒛᒣ"), timeNavigatorFont, 0, sf).Width + amWidth;
+				timeNavigatorWidth = (int)g.MeasureString(global::b.a("ᒚᒛᒣ"), timeNavigatorFont, 0, sf).Width + amWidth;
 			else
-				timeNavigatorWidth = (int)g.MeasureString(StringTable.Get("ᒚᒛ"), timeNavigatorFont, 0, sf).Width + amWidth;
+				timeNavigatorWidth = (int)g.MeasureString(global::b.a("ᒚᒛ"), timeNavigatorFont, 0, sf).Width + amWidth;
 
 			Rectangle tnRect = new Rectangle(printBounds.Left, timeNavigatorTop-1, timeNavigatorWidth + 5, bottomY-timeNavigatorTop+1);
 			int tnBoxHeight = rowHeight;
@@ -1858,15 +1858,15 @@ namespace Janus.Windows.Schedule
 			timeNavigatorLeft = printBounds.Left + timeNavigatorWidth + 10;
 
 			Point p1, p2;
-			int initialX = (int)g.MeasureString(StringTable.Get("ᒚᒛ"), timeNavigatorFont, tnRect.Width, sf).Width + printBounds.Left;
+			int initialX = (int)g.MeasureString(global::b.a("ᒚᒛ"), timeNavigatorFont, tnRect.Width, sf).Width + printBounds.Left;
 			string tnAM;
 			string tnPM;
-			string tnTimeFormat = StringTable.Get("ᒎᓑ");
+			string tnTimeFormat = global::b.a("ᒎᓑ");
 			if(schedule.TimeFormat == TimeFormat.TwentyFourHours)
 			{
-				tnTimeFormat = StringTable.Get("ᒎᒱ");
-				tnAM = StringTable.Get("ᒙᒙ");
-				tnPM = StringTable.Get("ᒙᒙ");
+				tnTimeFormat = global::b.a("ᒎᒱ");
+				tnAM = global::b.a("ᒙᒙ");
+				tnPM = global::b.a("ᒙᒙ");
 			}
 			else
 			{
@@ -1874,9 +1874,9 @@ namespace Janus.Windows.Schedule
 				tnPM = cultureInfo.DateTimeFormat.PMDesignator;
 			}
 			if(tnAM == string.Empty)
-				tnAM = StringTable.Get("ᒙᒙ");
+				tnAM = global::b.a("ᒙᒙ");
 			if(tnPM == string.Empty)
-				tnPM = StringTable.Get("ᒙᒙ");
+				tnPM = global::b.a("ᒙᒙ");
 			tnAM = tnAM.ToLower(cultureInfo);
 			tnPM = tnPM.ToLower(cultureInfo);
 			// The clip below keeps labels past the day's area off the page. The previous clip is
@@ -1903,7 +1903,7 @@ namespace Janus.Windows.Schedule
 			int mintick;
 			do
 			{
-				headerText = StringTable.Get("ᒙᒙ");
+				headerText = global::b.a("ᒙᒙ");
 				if(dispDate.TimeOfDay.Hours == 0)
 					headerText = tnAM;
 				else if(dispDate.TimeOfDay.Hours == 12)
@@ -1918,10 +1918,10 @@ namespace Janus.Windows.Schedule
 				timeString = dispDate.ToString(tnTimeFormat, cultureInfo);
 				if(interval == Interval.SixtyMinutes)
 				{
-					if(headerText == StringTable.Get("ᒙᒙ"))
-						timeString += StringTable.Get("ᒣ");
+					if(headerText == global::b.a("ᒙᒙ"))
+						timeString += global::b.a("ᒣ");
 					else
-						timeString += StringTable.Get("ᒉ");
+						timeString += global::b.a("ᒉ");
 				}
 				s = schedule.GetForeBrush(tnStyle);
 				sf.Alignment = StringAlignment.Far;
@@ -2464,9 +2464,9 @@ namespace Janus.Windows.Schedule
 				pen = Pens.Black;
 				Bitmap clockImage = null;
 				if(afternoon)
-					clockImage = new Bitmap(typeof(Schedule), StringTable.Get("ᓌᓕᓘᓌᓔᓗᓒᓐᓑᓝᒗᓋᓖᓙ"));
+					clockImage = new Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓗᓒᓐᓑᓝᒗᓋᓖᓙ"));
 				else
-					clockImage = new Bitmap(typeof(Schedule), StringTable.Get("ᓌᓕᓘᓌᓔᓍᓊᓢᒗᓋᓖᓙ"));
+					clockImage = new Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓍᓊᓢᒗᓋᓖᓙ"));
 				clockImage.MakeTransparent(Color.Magenta);
 				if(bounds.Right > clockRect.Right && bounds.Left <= clockRect.Left)
 					g.DrawImageUnscaled(clockImage, (int)clockRect.X, (int)clockRect.Y);
@@ -2582,9 +2582,9 @@ namespace Janus.Windows.Schedule
 			}
 			string text = "";
 			if(box.GetAppointment().Prefix != "")
-				text = string.Concat(box.GetAppointment().Prefix, StringTable.Get("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(box.GetAppointment().Prefix, global::b.a("ᒉ"), box.GetAppointment().Text);
 			else if(schedule.AppointmentsPrefix != "")
-				text = string.Concat(schedule.AppointmentsPrefix, StringTable.Get("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.GetAppointment().Text);
 			else
 				text = box.GetAppointment().Text;
 			Brush textBrush;
@@ -2843,9 +2843,9 @@ namespace Janus.Windows.Schedule
 			}
 			string text = "";
 			if(box.GetAppointment().Prefix != "")
-				text = string.Concat(box.GetAppointment().Prefix, StringTable.Get("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(box.GetAppointment().Prefix, global::b.a("ᒉ"), box.GetAppointment().Text);
 			else if(schedule.AppointmentsPrefix != "")
-				text = string.Concat(schedule.AppointmentsPrefix, StringTable.Get("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.GetAppointment().Text);
 			else
 				text = box.GetAppointment().Text;
 			if(grayShading)
@@ -3483,7 +3483,7 @@ namespace Janus.Windows.Schedule
 		{
 			if(pageNumberFont == null)
 			{
-				pageNumberFont = new Font(StringTable.Get("ᒽᓊᓑᓘᓖᓊ"), 8f);
+				pageNumberFont = new Font(global::b.a("ᒽᓊᓑᓘᓖᓊ"), 8f);
 			}
 			return pageNumberFont;
 		}

@@ -17,45 +17,45 @@ namespace Janus.Windows.Schedule
 			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.yl);
 			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.yu);
 			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas);
-			this.aex = (Color)reader.GetPropertyValue("BorderColor", typeof(Color), SystemColors.WindowFrame);
+			this.aex = (Color)JanusLayoutReader.GetPropertyValue(reader, "BorderColor", typeof(Color), SystemColors.WindowFrame);
 			Layout(reader,"CaptionFormatStyle", this.ys);
-			this.BackColor = (Color)reader.GetPropertyValue("BackColor", typeof(Color), SystemColors.Window);
-			this.yg = (Color)reader.GetPropertyValue("BackColorDown", typeof(Color), SystemColors.Window);
-			this.aak = (Font)reader.GetPropertyValue("CaptionHeaderFont", typeof(Font), null);
-			this.FlatBorderColor = (Color)reader.GetPropertyValue("FlatBorderColor", typeof(Color), SystemColors.ControlDark);
-			this.aav = (Color)reader.GetPropertyValue("ForeColor", typeof(Color), Color.Empty);
+			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColor", typeof(Color), SystemColors.Window);
+			this.yg = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColorDown", typeof(Color), SystemColors.Window);
+			this.aak = (Font)JanusLayoutReader.GetPropertyValue(reader, "CaptionHeaderFont", typeof(Font), null);
+			this.FlatBorderColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "FlatBorderColor", typeof(Color), SystemColors.ControlDark);
+			this.aav = (Color)JanusLayoutReader.GetPropertyValue(reader, "ForeColor", typeof(Color), Color.Empty);
 			Layout(reader,"DayHeaderFormatStyle", this.yq);
 			Layout(reader,"HeaderFormatStyle", this.yi);
 			Layout(reader,"MonthHeaderFormatStyle", this.yk);
-			this.aaf = (Font)reader.GetPropertyValue("MonthHeaderFont", typeof(Font), null);
+			this.aaf = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthHeaderFont", typeof(Font), null);
 			reader.DeserializeObject("ToolTipFormatStyle", this.ToolTipFormatStyle);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yn);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yo);
 			Layout(reader,"ᒽᓒᓖᓎᒷᓊᓟᓒᓐᓊᓝᓘᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yp);
 			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yj);
-			this.aaj = (Font)reader.GetPropertyValue("ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
+			this.aaj = (Font)JanusLayoutReader.GetPropertyValue(reader, "ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
 			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yt);
-			this.zy = (int)reader.GetPropertyValue("WatermarkImageColorMatrixAlpha", typeof(int), 255);
-			this.zv = (AlphaMode)reader.GetPropertyValue("WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
-			this.zw = (AlphaMode)reader.GetPropertyValue("WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-			this.zx = (AlphaMode)reader.GetPropertyValue("WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-			this.BackgroundImage = (Image)reader.GetPropertyValue("BackgroundImage", typeof(Image), null);
-			this.aab = (ImageDrawMode)reader.GetPropertyValue("BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
-			this.BorderStyle = (BorderStyle)reader.GetPropertyValue("BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
-			this.afj = (ClockStyle)reader.GetPropertyValue("ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
-			this.yf = (float)reader.GetPropertyValue("ConnectionsLineWidth", typeof(float), 0f);
-			this.afl = (Appearance)reader.GetPropertyValue("DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
-			this.agm = (bool)reader.GetPropertyValue("DrawWorkingHours", typeof(bool), true);
-			this.aam = (bool)reader.GetPropertyValue("DrawCaptionHeader", typeof(bool), true);
-			this.ThemedAreas = (ThemedArea)reader.GetPropertyValue("ThemedAreas", typeof(ThemedArea), ThemedArea.All);
-			this.View = (ScheduleView)reader.GetPropertyValue("View", typeof(ScheduleView), ScheduleView.DayView);
+			this.zy = (int)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlpha", typeof(int), 255);
+			this.zv = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
+			this.zw = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.zx = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImage", typeof(Image), null);
+			this.aab = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
+			this.BorderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader, "BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
+			this.afj = (ClockStyle)JanusLayoutReader.GetPropertyValue(reader, "ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
+			this.yf = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
+			this.afl = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
+			this.agm = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawWorkingHours", typeof(bool), true);
+			this.aam = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawCaptionHeader", typeof(bool), true);
+			this.ThemedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, "ThemedAreas", typeof(ThemedArea), ThemedArea.All);
+			this.View = (ScheduleView)JanusLayoutReader.GetPropertyValue(reader, "View", typeof(ScheduleView), ScheduleView.DayView);
 			// Font is assigned only when one was saved, so the current font is kept otherwise.
-			object font = reader.GetPropertyValue("Font", typeof(Font), null);
+			object font = JanusLayoutReader.GetPropertyValue(reader, "Font", typeof(Font), null);
 			if (font != null)
 			{
 				this.Font = (Font)font;
 			}
-			this.VisualStyle = (VisualStyle)reader.GetPropertyValue("VisualStyle", typeof(VisualStyle), Janus.Windows.Schedule.VisualStyle.Standard);
+			this.VisualStyle = (VisualStyle)JanusLayoutReader.GetPropertyValue(reader, "VisualStyle", typeof(VisualStyle), Janus.Windows.Schedule.VisualStyle.Standard);
 			// The watermark is reset first, so keys missing from "WatermarkImage" end up at their
 			// defaults rather than at the old values.
 			ResetWatermarkImage();
@@ -73,11 +73,11 @@ namespace Janus.Windows.Schedule
 			ade = true;
 			
 			PersistenceMode currentPersistenceMode = mode;
-			this.StartTimeMember = (string)reader.GetPropertyValue("StartTimeMember", typeof(string), string.Empty);
-			this.EndTimeMember = (string)reader.GetPropertyValue("EndTimeMember", typeof(string), string.Empty);
-			this.TextMember = (string)reader.GetPropertyValue("TextMember", typeof(string), string.Empty);
-			this.OwnerMember = (string)reader.GetPropertyValue("OwnerMember", typeof(string), string.Empty);
-			this.MultiOwner = (bool)reader.GetPropertyValue("ShowMultiOwnerList", typeof(bool), false);
+			this.StartTimeMember = (string)JanusLayoutReader.GetPropertyValue(reader, "StartTimeMember", typeof(string), string.Empty);
+			this.EndTimeMember = (string)JanusLayoutReader.GetPropertyValue(reader, "EndTimeMember", typeof(string), string.Empty);
+			this.TextMember = (string)JanusLayoutReader.GetPropertyValue(reader, "TextMember", typeof(string), string.Empty);
+			this.OwnerMember = (string)JanusLayoutReader.GetPropertyValue(reader, "OwnerMember", typeof(string), string.Empty);
+			this.MultiOwner = (bool)JanusLayoutReader.GetPropertyValue(reader, "ShowMultiOwnerList", typeof(bool), false);
 
 			bool donLoadFields = true;
 			bool donLoadImageList = true;
@@ -364,10 +364,10 @@ namespace Janus.Windows.Schedule
 			this.afp = new ImageList();
 			// ColorDepth and ImageSize are set before ImageStream, because changing either one on
 			// a populated ImageList discards its images.
-			this.afp.ColorDepth = (ColorDepth)reader.GetPropertyValue("ImageListColorDepth", typeof(ColorDepth), this.afp.ColorDepth);
-			this.afp.ImageSize = (System.Drawing.Size)reader.GetPropertyValue("ImageListSize", typeof(System.Drawing.Size), this.afp.ImageSize);
-			this.afp.ImageStream = (ImageListStreamer)reader.GetPropertyValue("ImageListImageStream", typeof(ImageListStreamer), this.afp.ImageStream);
-			this.afp.TransparentColor = (Color)reader.GetPropertyValue("ImageListTransparentColor", typeof(Color), this.afp.TransparentColor);
+			this.afp.ColorDepth = (ColorDepth)JanusLayoutReader.GetPropertyValue(reader, "ImageListColorDepth", typeof(ColorDepth), this.afp.ColorDepth);
+			this.afp.ImageSize = (System.Drawing.Size)JanusLayoutReader.GetPropertyValue(reader, "ImageListSize", typeof(System.Drawing.Size), this.afp.ImageSize);
+			this.afp.ImageStream = (ImageListStreamer)JanusLayoutReader.GetPropertyValue(reader, "ImageListImageStream", typeof(ImageListStreamer), this.afp.ImageStream);
+			this.afp.TransparentColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ImageListTransparentColor", typeof(Color), this.afp.TransparentColor);
 		}
 
 		void WriteImageList(JanusLayoutWriter writer)

@@ -1410,15 +1410,15 @@ namespace Janus.Windows.Schedule
             // Fields are assigned directly, so the setters' range, enum and opacity checks do not
             // run on loaded values; OnControlColorChanged afterwards drops cached brushes and pens
             // and re-derives the dark and light shades from the loaded ControlColor.
-            this.buttonAppearance = (Appearance)info.GetPropertyValue("ButtonAppearance", typeof(Appearance), Appearance.Light3D);
-            this.controlColor = (Color)info.GetPropertyValue("ControlColor", typeof(Color), SystemColors.Control);
-            this.controlTextColor = (Color)info.GetPropertyValue("ControlTextColor", typeof(Color), SystemColors.ControlText);
-            this.hoverBaseColor = (Color)info.GetPropertyValue("HoverBaseColor", typeof(Color), SystemColors.Highlight);
-            this.hoverBlendColor = (Color)info.GetPropertyValue("HoverBlendColor", typeof(Color), SystemColors.Window);
-            this.scrollBarColor = (Color)info.GetPropertyValue("ScrollBarColor", typeof(Color), SystemColors.ScrollBar);
-            this.backgroundBrushColor = (Color)info.GetPropertyValue("BackgroundBrushColor", typeof(Color), SystemColors.Window);
-            this.hoverBlend = (float)info.GetPropertyValue("HoverBlend", typeof(float), 0.667f);
-            this.hoverSelectedBlend = (float)info.GetPropertyValue("HoverSelectedBlend", typeof(float), 0.5f);
+            this.buttonAppearance = (Appearance)JanusLayoutReader.GetPropertyValue(info, "ButtonAppearance", typeof(Appearance), Appearance.Light3D);
+            this.controlColor = (Color)JanusLayoutReader.GetPropertyValue(info, "ControlColor", typeof(Color), SystemColors.Control);
+            this.controlTextColor = (Color)JanusLayoutReader.GetPropertyValue(info, "ControlTextColor", typeof(Color), SystemColors.ControlText);
+            this.hoverBaseColor = (Color)JanusLayoutReader.GetPropertyValue(info, "HoverBaseColor", typeof(Color), SystemColors.Highlight);
+            this.hoverBlendColor = (Color)JanusLayoutReader.GetPropertyValue(info, "HoverBlendColor", typeof(Color), SystemColors.Window);
+            this.scrollBarColor = (Color)JanusLayoutReader.GetPropertyValue(info, "ScrollBarColor", typeof(Color), SystemColors.ScrollBar);
+            this.backgroundBrushColor = (Color)JanusLayoutReader.GetPropertyValue(info, "BackgroundBrushColor", typeof(Color), SystemColors.Window);
+            this.hoverBlend = (float)JanusLayoutReader.GetPropertyValue(info, "HoverBlend", typeof(float), 0.667f);
+            this.hoverSelectedBlend = (float)JanusLayoutReader.GetPropertyValue(info, "HoverSelectedBlend", typeof(float), 0.5f);
 
             // This must come after every field is read: it rebuilds the shades from controlColor
             // and clears the background brush, so calling it earlier would leave brushes built

@@ -1,0 +1,28 @@
+namespace Janus.Windows.Schedule
+{
+	public partial class RecurrencePattern
+	{
+		/// <summary>The names a pattern's values are written under in a layout.</summary>
+		internal static class JNSW
+		{
+			internal const string dailyRecurrenceMode = "DailyRecurrenceMode";
+			internal const string dayOfMonth = "DayOfMonth";
+			internal const string dayOfWeek = "DayOfWeek";
+			internal const string duration = "Duration";
+			internal const string endTime = "EndTime";
+			internal const string exceptions = "Exceptions";
+			internal const string instanceId = "InstanceId";
+			internal const string interval = "Interval";
+			internal const string modifiedDate = "ModifiedDate";
+			internal const string monthOfYear = "MonthOfYear";
+			internal const string occurrenceInMonth = "OccurrenceInMonth";
+			internal const string occurrences = "Occurrences";
+			internal const string patternEndDate = "PatternEndDate";
+			internal const string patternStartDate = "PatternStartDate";
+			internal const string recurrenceEndMode = "RecurrenceEndMode";
+			internal const string recurrencePattern = "RecurrencePattern";
+			internal const string recurrenceType = "RecurrenceType";
+			internal const string startTime = "StartTime";
+		}
+	}
+}
