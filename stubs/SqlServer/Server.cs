@@ -238,12 +238,14 @@ namespace SqlServerStub
             buf[lastDone + 1] &= 0xFE;
             if (Environment.GetEnvironmentVariable("SQLSTUB_DEBUG") == "2") Console.Error.WriteLine("OUT " + BitConverter.ToString(buf, 0, (int)ms.Length));
             int total = (int)ms.Length, off = 0, max = packetSize - 8; byte id = 1;
+            var packets = new MemoryStream();
             do
             {
                 int n = Math.Min(max, total - off);
-                var h = new byte[] { 4, (byte)(off + n == total ? 1 : 0), (byte)((n + 8) >> 8), (byte)(n + 8), 0, 0, id++, 0 };
-                s.Write(h, 0, 8); s.Write(buf, off, n); off += n;
+                packets.Write(new byte[] { 4, (byte)(off + n == total ? 1 : 0), (byte)((n + 8) >> 8), (byte)(n + 8), 0, 0, id++, 0 }, 0, 8);
+                packets.Write(buf, off, n); off += n;
             } while (off < total);
+            s.Write(packets.GetBuffer(), 0, (int)packets.Length);
             s.Flush();
             ms.SetLength(0); lastDone = -1;
         }
@@ -370,7 +372,7 @@ namespace SqlServerStub
         readonly Engine engine;
         readonly TdsWriter output = new TdsWriter();
 
-        public TdsSession(TcpClient c) { client = c; stream = c.GetStream(); engine = new Engine(output) { Cancelled = Attention }; }
+        public TdsSession(TcpClient c) { client = c; c.NoDelay = true; stream = c.GetStream(); engine = new Engine(output) { Cancelled = Attention }; }
 
         bool attention;
 
@@ -455,8 +457,9 @@ namespace SqlServerStub
             ms.WriteByte(0xFF);
             foreach (var o in opts) ms.Write(o, 0, o.Length);
             var body = ms.ToArray();
-            var h = new byte[] { 4, 1, (byte)((body.Length + 8) >> 8), (byte)(body.Length + 8), 0, 0, 1, 0 };
-            stream.Write(h, 0, 8); stream.Write(body, 0, body.Length); stream.Flush();
+            var packet = new byte[body.Length + 8];
+            new byte[] { 4, 1, (byte)((body.Length + 8) >> 8), (byte)(body.Length + 8), 0, 0, 1, 0 }.CopyTo(packet, 0); body.CopyTo(packet, 8);
+            stream.Write(packet, 0, packet.Length); stream.Flush();
         }
 
         bool Login(byte[] d)
