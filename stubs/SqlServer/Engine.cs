@@ -186,6 +186,7 @@ namespace SqlServerStub
                 se.Number = m.StartsWith("Invalid object name") ? 208 : m.StartsWith("Invalid column name") ? 207 : m.StartsWith("Violation of") ? 2627 : m.StartsWith("Cannot insert the value NULL") ? 515 : 50000;
             }
             error = se.Number; errorMessage = se.Message;
+            fmtOnly = browse = false; // the client's SET FMTONLY OFF after the failing statement would not run
             o.Message(true, se.Number, se.State, se.Class, se.Message, f.Proc, 1);
             o.Done(f.InProc ? (byte)0xFF : (byte)0xFD, 2, 0, 0);
         }
@@ -513,7 +514,7 @@ namespace SqlServerStub
                     }
                     return;
                 case "sql":
-                    if (fmtOnly) return;
+                    if (fmtOnly && !s.Sql.StartsWith("CREATE TEMP")) return; // metadata only: temp tables are still made for the SELECTs after them
                     using (var cmd = Command(s.Sql, s.Vars, f))
                     {
                         int n = cmd.ExecuteNonQuery();
