@@ -85,7 +85,7 @@ namespace Janus.Windows.TimeLine
 				if ( groups.Count > 0 && topRow != null )
 				{
 					RowInfo row = topRow;
-					if ( row.a() != RowType.Group )
+					if ( row.RowType != RowType.Group )
 					{
 						// focusedRow takes the non-group row before g() replaces it. If g() yields null,
 						// the fallback call is made and the method returns before base.Invalidate.
@@ -559,7 +559,7 @@ namespace Janus.Windows.TimeLine
 
 		internal void b( RowInfo row )
 		{
-			TimeLineGroupRow selectedGroup = selectedItems.a( row.a().b() );
+			TimeLineGroupRow selectedGroup = selectedItems.a( row.Node.b() );
 			if ( allowMultiSelect )
 			{
 				// ModifierKeys is compared with ==, so only Ctrl alone or Alt alone counts;
@@ -580,7 +580,7 @@ namespace Janus.Windows.TimeLine
 							// A group row qualifies when its Group.Index equals row.c() and
 							// Utilities.CompareForGrouping reports its Value equal to row.a().b(). Every such row is
 							// passed to a, so several can be added in one call.
-							if ( Utilities.CompareForGrouping( r.Value, row.a().b(), null, true ) == 0 )
+							if ( Utilities.CompareForGrouping( r.Value, row.Node.b(), null, true ) == 0 )
 							{
 								r.a( row );
 								this.a( r );
@@ -614,7 +614,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( r.Group.Index == row.c() )
 				{
-					if ( Utilities.CompareForGrouping( r.Value, row.a().b(), null, true ) == 0 )
+					if ( Utilities.CompareForGrouping( r.Value, row.Node.b(), null, true ) == 0 )
 					{
 						r.a( row );
 						this.a( r );
@@ -680,7 +680,7 @@ namespace Janus.Windows.TimeLine
 
 			if ( row != null )
 			{
-				if ( row.a() == RowType.Group || row.a() != null )
+				if ( row.RowType == RowType.Group || row.a() != null )
 				{
 					// Double-clicks inside row.c() are ignored here; base.OnDoubleClick still runs
 					// at the end.
@@ -697,7 +697,7 @@ namespace Janus.Windows.TimeLine
 								int left = ClientRectangle.Left + groupIndent * row.c();
 								if ( pt.X > left && pt.X < left + RowHeaderWidth )
 								{
-									row.a().a().a( !row.a().a().a() );
+									row.Node.a().a( !row.Node.a().a() );
 									K();
 								}
 							}
@@ -705,7 +705,7 @@ namespace Janus.Windows.TimeLine
 						else
 						{
 							// t() and H() run after the toggle and before the repaint.
-							row.a().a( !row.c() );
+							row.Node.a( !row.c() );
 
 							t();
 							H();

@@ -24,7 +24,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
-			RowInfoCollection collection = jnsq.a().b();
+			RowInfoCollection collection = jnsq.Node.b();
 			int num = group.Index;
 			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
 			
@@ -88,7 +88,7 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle rectangle5 = rectangle4;
 					rectangle5.Width = rectangle.Width;
-					JNSP timescaleCollection = jnsq.a().a().a();
+					JNSP timescaleCollection = jnsq.Node.a().a();
 					TimeLineFormatStyle timeLineFormatStyle2 = formatStyle;
 					if (!timescaleCollection.FormatStyle.c())
 					{

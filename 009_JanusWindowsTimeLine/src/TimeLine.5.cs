@@ -1118,11 +1118,11 @@ namespace Janus.Windows.TimeLine
                         row.a(groupBuilder);
                         if (groups.Count <= 0)
                         {
-                            groupBuilder.a().c(row);
+                            groupBuilder.Children.c(row);
                         }
                         else
                         {
-                            groupBuilder.a().d(row);
+                            groupBuilder.Children.d(row);
                         }
                     }
                 }
@@ -1150,11 +1150,11 @@ namespace Janus.Windows.TimeLine
                 row.a(groupBuilder);
                 if (groups.Count <= 0)
                 {
-                    groupBuilder.a().c(row);
+                    groupBuilder.Children.c(row);
                 }
                 else
                 {
-                    groupBuilder.a().d(row);
+                    groupBuilder.Children.d(row);
                 }
             }
             if (FilterConditionApplied != null)
@@ -1232,11 +1232,11 @@ namespace Janus.Windows.TimeLine
                 if (groups.Count > 0)
                 {
                     rowCache.a(row);
-                    groupBuilder.a().d(row);
+                    groupBuilder.Children.d(row);
                 }
                 else
                 {
-                    groupBuilder.a().c(row);
+                    groupBuilder.Children.c(row);
                 }
                 groupBuilder.apv();
             }
@@ -1348,7 +1348,7 @@ namespace Janus.Windows.TimeLine
             if (rootRow != null)
             {
                 Graphics graphics = base.CreateGraphics();
-                a(graphics, groupBuilder.a(), rootRow);
+                a(graphics, groupBuilder.Children, rootRow);
                 graphics.Dispose();
                 graphics = null;
                 t();

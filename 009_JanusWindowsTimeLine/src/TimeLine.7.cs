@@ -283,13 +283,13 @@ namespace Janus.Windows.TimeLine
 		private void InitializeGroups()
 		{
 			// With no groups or no data, groupRows becomes an empty array rather than null.
-			if (groups.Count == 0 || groupBuilder == null || groupBuilder.a() == null)
+			if (groups.Count == 0 || groupBuilder == null || groupBuilder.Children == null)
 			{
 				groupRows = new TimeLineGroupRow[0];
 				return;
 			}
 			ArrayList arrayList = new ArrayList();
-			Initialize_Groups(groupBuilder.a(), arrayList, null);
+			Initialize_Groups(groupBuilder.Children, arrayList, null);
 			groupRows = new TimeLineGroupRow[arrayList.Count];
 			for (int i = 0; i < arrayList.Count; i++)
 			{
@@ -311,11 +311,11 @@ namespace Janus.Windows.TimeLine
 			// order.
 			foreach (RowNode item in sr)
 			{
-				if (item.a() == RowType.Group)
+				if (item.Type == RowType.Group)
 				{
-					row = new TimeLineGroupRow(item.a(), item.b(), item.a(), item, this, pj);
+					row = new TimeLineGroupRow(item.Group, item.b(), item.Children, item, this, pj);
 					hs.Add(row);
-					Initialize_Groups(item.a(), hs, row);
+					Initialize_Groups(item.Children, hs, row);
 				}
 			}
 		}
@@ -330,9 +330,9 @@ namespace Janus.Windows.TimeLine
 			if (kc.a() == null)
 			{
 				//If we are in the innermost group
-				if (mc.a().a() != null)
+				if (mc.Node.Group != null)
 				{
-					Record_Collect(kc, g, mc, mc.a().a().ail);
+					Record_Collect(kc, g, mc, mc.Node.Group.ail);
 				}
 				else
 				{
@@ -352,9 +352,9 @@ namespace Janus.Windows.TimeLine
 					// order.
 					tierRenderer.a(ass); 
 
-					if (schim.a() != null)
+					if (schim.Children != null)
 					{
-						this.InitializeTimelineRows(g, schim.a(), ass);
+						this.InitializeTimelineRows(g, schim.Children, ass);
 
 					}
 				}
@@ -654,7 +654,7 @@ namespace Janus.Windows.TimeLine
 			int numRowsBeforeUpdate = tierRenderer.Count;
 			foreach (RowNode tmpi in Rs)
 			{
-				TimeLineItem record2 = tmpi.a();
+				TimeLineItem record2 = tmpi.Record;
 				record2.a(hr);
 				DateTime timelineItemStartTime;
 				object lsb = record2.StartTime;
@@ -706,7 +706,7 @@ namespace Janus.Windows.TimeLine
 						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
-							TimeLineGroupRow jCourse = this.a(dt.a().b(), hr, dt.a());
+							TimeLineGroupRow jCourse = this.a(dt.Node.b(), hr, dt.a());
 							jZw.a(jCourse);
 						}
 						JNSS Dn = wUnavailable.a();
@@ -1264,7 +1264,7 @@ namespace Janus.Windows.TimeLine
 				{
 					RowInfo jNo = new RowInfo(RowType.SourceRow, groupBuilder, (RowInfo)null);
 					Graphics g = CreateGraphics();
-					InitializeTimelineRows(g, groupBuilder.a(), jNo);
+					InitializeTimelineRows(g, groupBuilder.Children, jNo);
 					t();
 					g.Dispose();
 					g = null;

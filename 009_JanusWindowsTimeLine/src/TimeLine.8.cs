@@ -650,9 +650,9 @@ namespace Janus.Windows.TimeLine
 					{
 						// The earliest start at or after lastDate is picked. On equal starts, the first
 						// one seen is kept.
-						if (this.lastDate <= item.a().StartTime)
+						if (this.lastDate <= item.Record.StartTime)
 						{
-							if (nextItem == null || nextItem.a().StartTime > item.a().StartTime)
+							if (nextItem == null || nextItem.Record.StartTime > item.Record.StartTime)
 							{
 								nextItem = item;
 							}
@@ -662,7 +662,7 @@ namespace Janus.Windows.TimeLine
 
 				if (nextItem != null)
 				{
-                    this.EnsureVisible(nextItem.a());
+                    this.EnsureVisible(nextItem.Record);
 				}
 			}
 		}
@@ -679,9 +679,9 @@ namespace Janus.Windows.TimeLine
 
 			if (searchArea != null && searchArea.a() != null)
 			{
-				if (searchArea.a().a().a() == null)
+				if (searchArea.Node.a().a() == null)
 				{
-					items = searchArea.a().a();
+					items = searchArea.Node.Children;
 				}
 				else
 				{
@@ -724,14 +724,14 @@ namespace Janus.Windows.TimeLine
 
 					if (isCurrentItemParent)
 					{
-						TimeLineItem itemTemp = item.a();
+						TimeLineItem itemTemp = item.Record;
 						if (dateVisibleFirst >= itemTemp.StartTime)
 						{
 							// An item starting exactly at dateVisibleFirst is skipped if it is the
 							// firstIndex item or its d() is at or past lastIndex.
 							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() >= lastIndex)))
 							{
-								if (nextItem == null || nextItem.a().StartTime < itemTemp.StartTime)
+								if (nextItem == null || nextItem.Record.StartTime < itemTemp.StartTime)
 								{
 									nextItem = item;
 								}
@@ -742,7 +742,7 @@ namespace Janus.Windows.TimeLine
 
 				if (nextItem != null)
 				{
-					this.focusedItem = nextItem.a();
+					this.focusedItem = nextItem.Record;
 					this.q(this.focusedItem);
 					this.ScrollIntoView(nextItem);
 					// Update processes the pending paint before akf's location is read for the
@@ -772,9 +772,9 @@ namespace Janus.Windows.TimeLine
 
 			if (searchArea != null && searchArea.a() != null)
 			{
-				if (searchArea.a().a().a() == null)
+				if (searchArea.Node.a().a() == null)
 				{
-					items = searchArea.a().a();
+					items = searchArea.Node.Children;
 				}
 				else
 				{
@@ -817,14 +817,14 @@ namespace Janus.Windows.TimeLine
 
 					if (isCurrentItemParent)
 					{
-						TimeLineItem itemTemp = item.a();
+						TimeLineItem itemTemp = item.Record;
 						if (dateVisibleLast <= itemTemp.StartTime)
 						{
 							// Same tie rule as FindPreviousItem, but with d() at or before
 							// lastIndex.
 							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() <= lastIndex)))
 							{
-								if (nextItem == null || nextItem.a().StartTime > itemTemp.StartTime)
+								if (nextItem == null || nextItem.Record.StartTime > itemTemp.StartTime)
 								{
 									nextItem = item;
 								}
@@ -835,7 +835,7 @@ namespace Janus.Windows.TimeLine
 
 				if (nextItem != null)
 				{
-					this.focusedItem = nextItem.a();
+					this.focusedItem = nextItem.Record;
 					this.q(this.focusedItem);
 					this.EnsureVisible(this.focusedItem);
 					this.Update();
@@ -909,7 +909,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			RowNode itemResult = null;
-			itemResult = this.FindItemNode(this.groupBuilder.a(), item);
+			itemResult = this.FindItemNode(this.groupBuilder.Children, item);
 			if (itemResult != null)
 			{
 				this.ScrollIntoView(itemResult);
@@ -926,14 +926,14 @@ namespace Janus.Windows.TimeLine
 			{
 				if (itemCurrent.a() != null)
 				{
-					RowNode itemResult = this.FindItemNode(itemCurrent.a(), item);
+					RowNode itemResult = this.FindItemNode(itemCurrent.Children, item);
 					if (itemResult == null)
 					{
 						continue;
 					}
 					return itemResult;
 				}
-				if ((object)itemCurrent.a() == (object)item)
+				if ((object)itemCurrent.Record == (object)item)
 				{
 					return itemCurrent;
 				}
@@ -991,9 +991,9 @@ namespace Janus.Windows.TimeLine
 			// something was expanded.
 			for (currentUtilizingItem = itemUtilizer.a(); currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.a())
 			{
-				if (!currentUtilizingItem.a())
+				if (!currentUtilizingItem.Expanded)
 				{
-					currentUtilizingItem.a(true);
+					currentUtilizingItem.Expanded = true;
 					changeHandled = true;
 				}
 			}
@@ -1031,7 +1031,7 @@ namespace Janus.Windows.TimeLine
 			{
 				secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
 			}
-			System.DateTime dateUtilizerStart = itemUtilizer.a().StartTime;
+			System.DateTime dateUtilizerStart = itemUtilizer.Record.StartTime;
 			if (dateUtilizerStart > DateTime.MinValue)
 			{
 				this.FirstDate = dateUtilizerStart.AddSeconds(-secondsForRowSwitch);
@@ -1113,9 +1113,9 @@ namespace Janus.Windows.TimeLine
 					{
 						// The comparison is strict, so an item starting exactly at firstDate is not
 						// picked. The latest earlier start wins.
-						if (this.firstDate > item.a().StartTime)
+						if (this.firstDate > item.Record.StartTime)
 						{
-							if (nextItem == null || nextItem.a().StartTime < item.a().StartTime)
+							if (nextItem == null || nextItem.Record.StartTime < item.Record.StartTime)
 							{
 								nextItem = item;
 							}
@@ -1543,24 +1543,24 @@ namespace Janus.Windows.TimeLine
 			try
 			{
 				RowInfo areaResult = this.GetAreaAt(x, y);
-				if (areaResult != null && areaResult.a() != RowType.None)
+				if (areaResult != null && areaResult.RowType != RowType.None)
 				{
-					if (areaResult.a() == RowType.Group)
+					if (areaResult.RowType == RowType.Group)
 					{
-						return this.a(areaResult.a().b(), areaResult.c(), areaResult.a());
+						return this.a(areaResult.Node.b(), areaResult.c(), areaResult.a());
 					}
 					else
 					{
 						// For a non-group row, the walk goes up through a() until it finds a group
 						// row. If none is found, or any exception occurs, the result is null.
-						areaResult = areaResult.a();
+						areaResult = areaResult.Parent;
 						while (areaResult != null)
 						{
-							if (areaResult.a() == RowType.Group)
+							if (areaResult.RowType == RowType.Group)
 							{
-								return this.a(areaResult.a().b(), areaResult.c(), areaResult.a());
+								return this.a(areaResult.Node.b(), areaResult.c(), areaResult.a());
 							}
-							areaResult = areaResult.a();
+							areaResult = areaResult.Parent;
 						}
 					}
 				}

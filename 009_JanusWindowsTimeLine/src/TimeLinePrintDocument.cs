@@ -767,7 +767,7 @@ namespace Janus.Windows.TimeLine
             if (timeLine.groupBuilder != null)
             {
                 Janus.Windows.TimeLine.Internal.RowInfo root = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.SourceRow, timeLine.groupBuilder, (Janus.Windows.TimeLine.Internal.RowInfo)null);
-                AddGroupRows(g, timeLine.groupBuilder.a(), root);
+                AddGroupRows(g, timeLine.groupBuilder.Children, root);
                 BuildPrintedRows();
             }
         }
@@ -791,30 +791,30 @@ namespace Janus.Windows.TimeLine
             int lastLevel = 0;
             foreach (Janus.Windows.TimeLine.Internal.RowInfo row in rows)
             {
-                if (row.a() == RowType.Group)
+                if (row.RowType == RowType.Group)
                 {
                     // A group at the same level or shallower than the last one is a sibling or an
                     // ancestor, so it prints even under a collapsed group.
-                    if (expanded || PrintCollapsedRows || row.a().a().ail <= lastLevel)
+                    if (expanded || PrintCollapsedRows || row.Node.Group.ail <= lastLevel)
                     {
                         row.b(printedRows.Count);
                         // When the last group level is shown as a row header, its group rows
                         // become headers beside the records, not rows of their own.
-                        if (row.a().a().ail != TimeLine.Groups.Count - 1 || !TimeLine.ShowLastGroupAsRowHeader)
+                        if (row.Node.Group.ail != TimeLine.Groups.Count - 1 || !TimeLine.ShowLastGroupAsRowHeader)
                         {
                             printedRows.Add(row);
-                            expanded = row.a().a();
+                            expanded = row.Node.Expanded;
                         }
                         else
                         {
                             expanded = true;
                         }
-                        lastLevel = row.a().a().ail;
+                        lastLevel = row.Node.Group.ail;
                         // Items under a leaf group are listed and tagged with the current printed
                         // row count.
-                        if (row.a().a().a() == null && (expanded || printCollapsedRows))
+                        if (row.Node.a().a() == null && (expanded || printCollapsedRows))
                         {
-                            foreach (Janus.Windows.TimeLine.Internal.RowNode item in row.a().a())
+                            foreach (Janus.Windows.TimeLine.Internal.RowNode item in row.Node.Children)
                             {
                                 item.a().b(printedRows.Count);
                                 printedItems.Add(item.a().are());
@@ -824,7 +824,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else if (expanded || PrintCollapsedRows)
                 {
-                    if (row.a() == RowType.Record)
+                    if (row.RowType == RowType.Record)
                     {
                         row.b(printedRows.Count);
                         printedRows.Add(row);
@@ -834,7 +834,7 @@ namespace Janus.Windows.TimeLine
             // Without groups, every item sits on row 0 and the root's items are listed directly.
             if (TimeLine.Groups.Count == 0)
             {
-                foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.groupBuilder.a())
+                foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.groupBuilder.Children)
                 {
                     item.a().b(0);
                     printedItems.Add(item.a().are());
@@ -850,9 +850,9 @@ namespace Janus.Windows.TimeLine
         {
             if (nodes.a() == null)
             {
-                if (parent.a().a() != null)
+                if (parent.Node.a() != null)
                 {
-                    AddItemRows(nodes, g, parent, parent.a().a().ail);
+                    AddItemRows(nodes, g, parent, parent.Node.Group.ail);
                     return;
                 }
                 AddItemRows(nodes, g, parent, 0);
@@ -866,7 +866,7 @@ namespace Janus.Windows.TimeLine
                 rows.a(groupRow);
                 if (node.a() != null)
                 {
-                    AddGroupRows(g, node.a(), groupRow);
+                    AddGroupRows(g, node.Children, groupRow);
                 }
             }
         }
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.TimeLine
             int firstRowIndex = rows.Count;
             foreach (Janus.Windows.TimeLine.Internal.RowNode node in nodes)
             {
-                item = node.a();
+                item = node.Record;
                 item.a(level);
                 startValue = item.StartTime;
                 endTime = item.EndTime;
@@ -1065,7 +1065,7 @@ namespace Janus.Windows.TimeLine
                         newRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Record, level, parent);
                         if (hasRowHeaders && parent != null)
                         {
-                            TimeLineGroupRow groupRow = timeLine.a(parent.a().b(), level, parent.a());
+                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.b(), level, parent.a());
                             newRow.a(groupRow);
                         }
                         JNSS newLane = lanes.a();
@@ -1572,9 +1572,9 @@ namespace Janus.Windows.TimeLine
                     }
                     if (index >= currentRow)
                     {
-                        if (row.a() == RowType.Group)
+                        if (row.RowType == RowType.Group)
                         {
-                            group = TimeLine.Groups[row.a().a().ail];
+                            group = TimeLine.Groups[row.Node.Group.ail];
                             PaintGroupRow(g, area, top, row, stringFormat, previousRow, group, groupStyle, bounds);
                         }
                         else
@@ -1622,7 +1622,7 @@ namespace Janus.Windows.TimeLine
                 {
                     if (TimeLine.Groups.Count > 0)
                     {
-                        if (previousRow.a() == RowType.Record)
+                        if (previousRow.RowType == RowType.Record)
                         {
                             if (grayShading)
                             {
@@ -1651,7 +1651,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="area">Page to draw in.</param>
         private void PaintGroupRow(System.Drawing.Graphics g, System.Drawing.Rectangle area, int top, Janus.Windows.TimeLine.Internal.RowInfo row, System.Drawing.StringFormat stringFormat, Janus.Windows.TimeLine.Internal.RowInfo previousRow, TimeLineGroup group, TimeLineFormatStyle groupStyle, System.Drawing.Rectangle bounds)
         {
-            object value = row.a().b();
+            object value = row.Node.b();
             int level = group.Index;
             TimeLineGroupRow groupRow = timeLine.a(value, level, row.a());
             int left = area.Left + timeLine.GroupIndent * level;
@@ -1695,7 +1695,7 @@ namespace Janus.Windows.TimeLine
                 System.Drawing.Rectangle indentBounds = new Rectangle(area.Left, rowBounds.Top, left, rowHeight);
                 System.Drawing.Rectangle fillBounds = indentBounds;
                 fillBounds.Width = area.Width;
-                TimeLineGroup parentGroup = row.a().a().a();
+                TimeLineGroup parentGroup = row.Node.a().a();
                 TimeLineFormatStyle parentStyle = groupStyle;
                 if (!parentGroup.FormatStyle.c())
                 {
@@ -1867,7 +1867,7 @@ namespace Janus.Windows.TimeLine
 
             if (timeLine.AllowExpandRowHeader && PrintExpandBox)
             {
-                PaintExpandBox(g, expandBounds, style, row.a().c(), true);
+                PaintExpandBox(g, expandBounds, style, row.Node.c(), true);
             }
         }
 
