@@ -875,7 +875,11 @@ namespace SqlServerStub
             while (true)
             {
                 var it = new FromItem { Join = join };
-                if (IsOp("("))
+                if (IsOp("(") && !(Peek().U == "SELECT" || Peek().U == "WITH" || Peek().K == K.Op && Peek().S == "("))
+                {
+                    p++; it.Sql = "(" + FromSql(FromItems()) + ")"; ExpectOp(")"); // (a JOIN b ON ...) JOIN c
+                }
+                else if (IsOp("("))
                 {
                     p++; string into; it.Sql = "(" + Query(null, null, out into) + ")"; ExpectOp(")");
                 }
