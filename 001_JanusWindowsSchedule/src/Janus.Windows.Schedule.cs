@@ -383,7 +383,7 @@ namespace Janus.Windows.Schedule
 		internal void OnHiddenAppointmentClick(System.DateTime time)
 		{
 			// The arguments carry zj along with the clicked time.
-			HiddenAppointmentsEventArgs haa = new HiddenAppointmentsEventArgs(time,this.zj);
+			HiddenAppointmentsEventArgs haa = new HiddenAppointmentsEventArgs(time,this.view);
 			this.OnHiddenAppointmentClick(haa);
 		}
 
@@ -972,7 +972,7 @@ namespace Janus.Windows.Schedule
 			// Data bindings are reapplied from acz and ada before the base call raises
 			// BindingContextChanged, so handlers of that event see bindings made against the new
 			// context.
-			this.SetDataBindings(this.acz, this.ada,false);
+			this.SetDataBindings(this.dataSource, this.ada,false);
 			base.OnBindingContextChanged (e);
 		}
 
@@ -1004,9 +1004,9 @@ namespace Janus.Windows.Schedule
         internal void WhenAddingAppointment(JanusLayoutWriter writer, ScheduleAppointment appointment)
         {
             ScheduleField field = null;
-            for (int i = 0; i < this.adc.Count; i++)
+            for (int i = 0; i < this.fields.Count; i++)
             {
-                field = this.adc[i];
+                field = this.fields[i];
                 object value = this.GetValue(appointment, field);
                 // Null values are not written. On load the key is then missing, and that field of
                 // the item is left unchanged.
@@ -1037,7 +1037,7 @@ namespace Janus.Windows.Schedule
             // every later field would read the key written for a different field.
             int i = 0;
             object value;
-            foreach (ScheduleField field in this.adc)
+            foreach (ScheduleField field in this.fields)
             {
                 value = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + i, field.Type, null);
                 // A missing or null stored value leaves the item's member as it was.
@@ -1056,7 +1056,7 @@ namespace Janus.Windows.Schedule
                     sa.forceSchedule = this;
                 if (FilterConditionApplied.Filter(sa))
                 {
-                    zb.AddInternal(sa);
+                    appointments.AddInternal(sa);
                     sa.forceSchedule = null;
                     return;
                 }
@@ -1064,7 +1064,7 @@ namespace Janus.Windows.Schedule
             else
             {
                 // Without a filter every loaded appointment is added.
-                zb.AddInternal(sa);
+                appointments.AddInternal(sa);
             }
 
         }
@@ -1079,14 +1079,14 @@ namespace Janus.Windows.Schedule
             // order. That order then decides the keys used by SaveAppointments.
             if (this.adk != null && !IsUpdating())
             {
-                this.adc.Clear();
+                this.fields.Clear();
                 PropertyDescriptorCollection pdc = this.adk.GetItemProperties();
 
                 ScheduleField column;
                 foreach (System.ComponentModel.PropertyDescriptor pd in pdc)
                 {
                     column = new ScheduleField(pd.Name);
-                    this.adc.Add(column);
+                    this.fields.Add(column);
                 }
             }
             
@@ -1117,7 +1117,7 @@ namespace Janus.Windows.Schedule
 			// When overwriteFields is true, the current fields are dropped so those in the stream
 			// replace them. When it is false the existing fields are kept.
 			if(air)
-				adc.Clear();
+				fields.Clear();
  
             JanusLayoutReader reader = JanusLayoutReader.FromStream(stream);
             // This root entry name must be the same one SaveAppointments writes, or nothing is

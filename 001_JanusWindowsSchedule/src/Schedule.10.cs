@@ -26,13 +26,13 @@ namespace Janus.Windows.Schedule
 		internal void RefreshData()
 		{
 			// Remove all recurring appointments.
-			this.zd.Clear();
+			this.recurrenceAppointments.Clear();
 
 			// Clean member collection.
 			zc.a();
-			this.zb.a();
+			this.appointments.a();
 			this.abt = null;
-			this.aez.a();
+			this.selectedAppointments.a();
 			this.agp = null;
 			this.ago = DateTime.MaxValue;
 
@@ -274,7 +274,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void ResolveResolution()
 		{
-			this.zb.a();
+			this.appointments.a();
 			
 			foreach (ScheduleAppointment app in this.zc)
 			{
@@ -289,14 +289,14 @@ namespace Janus.Windows.Schedule
 					{
 						if (this.FilterConditionApplied.a(app))
 						{
-							this.zb.d(app);
+							this.appointments.d(app);
 							app.ajb = null;
 						}
 					}
 					else
 					{
 						// Missing condition - so simple add
-						this.zb.d(app);
+						this.appointments.d(app);
 						app.ajb = null;
 					}
 				}
@@ -324,49 +324,49 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (ScheduleAppointmentOwner owner in this.yz)
 				{
-					if (this.zf.Count > 0)
+					if (this.dates.Count > 0)
 					{
-						foreach (DateTime dt in this.zf)
+						foreach (DateTime dt in this.dates)
 						{
-							eachOwner = new DayElementSwitch(zb, dt, false, owner);
+							eachOwner = new DayElementSwitch(appointments, dt, false, owner);
 							ael.a(eachOwner);							
 						}
 					}
 					else
 					{
-						eachOwner = new DayElementSwitch(zb, ze, false, owner);
+						eachOwner = new DayElementSwitch(appointments, currentDate, false, owner);
 						ael.a(eachOwner);	
 					}
 				}
 			}
 			else if (this.afi != null)
 			{
-				if (this.zf.Count > 0)
+				if (this.dates.Count > 0)
 				{
-					foreach (DateTime dt in this.zf)
+					foreach (DateTime dt in this.dates)
 					{
-						eachOwner = new DayElementSwitch(zb, dt, false, afi);
+						eachOwner = new DayElementSwitch(appointments, dt, false, afi);
 						ael.a(eachOwner);
 					}
 				}
 				else
 				{
-					eachOwner = new DayElementSwitch(zb, ze, false, afi);
+					eachOwner = new DayElementSwitch(appointments, currentDate, false, afi);
 					ael.a(eachOwner);	
 					return;
 				}
 			}
-			else if (this.zf.Count > 0)
+			else if (this.dates.Count > 0)
 			{
-				foreach (DateTime dt in this.zf)
+				foreach (DateTime dt in this.dates)
 				{
-					DayElementSwitch allDaySwitch = new DayElementSwitch(zb, dt, false);
+					DayElementSwitch allDaySwitch = new DayElementSwitch(appointments, dt, false);
 					ael.a(allDaySwitch);
 				}
 			}
 			else
 			{
-				DayElementSwitch allDaySwitch = new DayElementSwitch(zb, ze, false);
+				DayElementSwitch allDaySwitch = new DayElementSwitch(appointments, currentDate, false);
 				ael.a(allDaySwitch);
 			}
 		}
@@ -474,7 +474,7 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object.
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, aar, (int)this.Interval, false, zj, ar.a(), this);
+				appDrawingArea = new ScheduleItem(app, aar, (int)this.Interval, false, view, ar.a(), this);
 				
 				appDrawingArea.custom_font = otherFont;
 				appDrawingArea.LeftMargin = y;
@@ -509,7 +509,7 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.a(app);
 				appDrawingArea.jz = Rectangle.Empty;
 
-				appDrawingArea.a(60 /(int) afx);
+				appDrawingArea.a(60 /(int) interval);
 				appDrawingArea.kg = temp;
 	
 				appDrawingArea.Width = ar.rz.Width;
@@ -549,7 +549,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (create) 
 				{
-                    ScheduleItem appDrawingArea = new ScheduleItem(app, aar, (int)afx, false, zj, dateOV, this);
+                    ScheduleItem appDrawingArea = new ScheduleItem(app, aar, (int)interval, false, view, dateOV, this);
                     appDrawingArea.custom_font = DayFont;
                     appDrawingArea.n = false;
                     // Offsets are in minutes, computed as slot times yy. For example, locStart 4
@@ -574,11 +574,11 @@ namespace Janus.Windows.Schedule
 					ScheduleItem appDrawingArea = (ScheduleItem)aeo[getDayAppArrayPos()];
 					
 					appDrawingArea.custom_font = DayFont;
-					appDrawingArea.a(zj);
+					appDrawingArea.a(view);
 					appDrawingArea.a(app);
 					appDrawingArea.jz = Rectangle.Empty;
 
-					appDrawingArea.a(60 / (int)afx);
+					appDrawingArea.a(60 / (int)interval);
 					appDrawingArea.kg = dateOV;
 					appDrawingArea.Width = ar.rz.Width;
 					appDrawingArea.kf = aar;
@@ -658,16 +658,16 @@ namespace Janus.Windows.Schedule
 		[DefaultValue(HiddenAppointmentMode.Automatic)]
 		public HiddenAppointmentMode HiddenAppointmentMode
 		{
-			get { return aes; }
+			get { return hiddenAppointmentMode; }
 			set 
 			{ 
 				// Rejects values that are not defined in the enum, such as integers cast to it.
 				if (!Enum.IsDefined(typeof(HiddenAppointmentMode), value))
 					throw new InvalidEnumArgumentException();
 
-				if (aes != value) 
+				if (hiddenAppointmentMode != value) 
 				{
-					aes = value;
+					hiddenAppointmentMode = value;
 					this.afw = true;
 					this.Invalidate();
 				}
@@ -692,7 +692,7 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, this.aar, (int)afx,
+				appDrawingArea = new ScheduleItem(app, this.aar, (int)interval,
 												   true, ScheduleView.MonthView, app.StartTime, this);
 				appDrawingArea.custom_font = DayFont;
 
@@ -723,7 +723,7 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.n = false;
 				appDrawingArea.jz = Rectangle.Empty;
 				appDrawingArea.a(app);
-				appDrawingArea.a(60 / (int)afx);
+				appDrawingArea.a(60 / (int)interval);
 				appDrawingArea.kg = app.StartTime;
 				appDrawingArea.kf = aar;
 				appDrawingArea.c(true); appDrawingArea.f(true);
@@ -797,7 +797,7 @@ namespace Janus.Windows.Schedule
                 aae = null;
             }
 
-			if (afx != Interval.SixtyMinutes)
+			if (interval != Interval.SixtyMinutes)
 			{
 				// The point size is truncated before doubling, so 8.25 pt becomes 16.
 				int DayFontSize = (int)this.DayFont.SizeInPoints * 2;
@@ -819,26 +819,26 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{ 
-				return aeu;	
+				return maxDate;	
 			}
 			set
 			{
-				if (this.aeu != value)
+				if (this.maxDate != value)
 				{
 					// Only the date part is stored and checked. The upper bound matches the
 					// default set in ResetMaxDate.
-					if (value.Date < this.aev)
+					if (value.Date < this.minDate)
 						throw new ArgumentOutOfRangeException(ScheduleStrings.MAXDATECANNOTBELTMINDATE);
 
 					if (value.Date > new DateTime(9998, 12, 31))
 						throw new ArgumentOutOfRangeException(value.ToShortDateString() + ScheduleStrings.MAXDATE);
 
-					aeu = value.Date;
+					maxDate = value.Date;
 					this.OnMaxDateChanged(EventArgs.Empty);
 
 					// Weeks is shrunk only when the whole range is shorter than ack weeks,
 					// rounding up. For example, 10 days gives 1 full week plus a remainder, so 2.
-					int days = (int)aeu.Subtract(aev).TotalDays;
+					int days = (int)maxDate.Subtract(minDate).TotalDays;
 					if (days / 7 < ack)
 					{
 						int weeks = days / 7;
@@ -849,9 +849,9 @@ namespace Janus.Windows.Schedule
 
 					// When the current date falls beyond the new maximum, Date is moved and the
 					// method returns before SaveScheduleLayout.
-					if (aeu < ze)
+					if (maxDate < currentDate)
 					{
-						Date = aeu;
+						Date = maxDate;
 						return;
 					}
 
@@ -877,7 +877,7 @@ namespace Janus.Windows.Schedule
 		/// <returns>True if MaxDate has changed, false if not.</returns> 
 		public bool ShouldSerializeMaxDate()
 		{
-			return !this.aeu.Equals(DateTime.MaxValue.Date.AddYears(-1));
+			return !this.maxDate.Equals(DateTime.MaxValue.Date.AddYears(-1));
 		}
 
 		/// <summary>
@@ -893,24 +893,24 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return aev;
+				return minDate;
 			}
 			set
 			{
 				// The comparison uses the full value while aev holds only a date, so a value with
 				// a time part always passes this check.
-				if (this.aev != value)
+				if (this.minDate != value)
 				{
-					if (value.Date > aeu)
+					if (value.Date > maxDate)
 						throw new ArgumentOutOfRangeException(ScheduleStrings.MINDATECANNOTBEGTMAXDATE);
 
 					if (value.Date < new DateTime(1, 2, 1))
 						throw new ArgumentOutOfRangeException(value.ToShortDateString() + ScheduleStrings.MINDATEATLEAST);
 
-					aev = value.Date;
+					minDate = value.Date;
 					this.OnMinDateChanged(EventArgs.Empty);
 
-					int days = (int)aeu.Subtract(aev).TotalDays;
+					int days = (int)maxDate.Subtract(minDate).TotalDays;
 					if (days / 7 < ack)
 					{
 						int weeks = days / 7;
@@ -921,9 +921,9 @@ namespace Janus.Windows.Schedule
 
 					// When the current date falls before the new minimum, Date is moved and the
 					// method returns before SaveScheduleLayout.
-					if (aev > ze)
+					if (minDate > currentDate)
 					{
-						Date = aev;
+						Date = minDate;
 						return;
 					}
 
@@ -938,7 +938,7 @@ namespace Janus.Windows.Schedule
 		/// <returns>True if MinDate has changed, false if not.</returns> 
 		public bool ShouldSerializeMinDate()
 		{
-			return !this.aev.Equals(DateTime.MinValue.AddMonths(1));
+			return !this.minDate.Equals(DateTime.MinValue.AddMonths(1));
 		}
 
 		/// <summary>
@@ -1081,9 +1081,9 @@ namespace Janus.Windows.Schedule
 		/// <param name="app">ScheduleAppointment - Appointment to remove.</param>
 		internal void RemoveFromSelectedAppointments(ScheduleAppointment app)
 		{
-			if (aez != null)
+			if (selectedAppointments != null)
 			{
-				if (aez.Contains(app))
+				if (selectedAppointments.Contains(app))
 				{
 					// The focused appointment reference is cleared too, so it does not point at a
 					// deselected item.
@@ -1092,7 +1092,7 @@ namespace Janus.Windows.Schedule
 						this.abt = null;
 					}
 					app.aiv = false;
-					aez.Remove(app);
+					selectedAppointments.Remove(app);
 				}
 			}
 		}
@@ -1104,10 +1104,10 @@ namespace Janus.Windows.Schedule
 		/// <param name="app">ScheduleAppointment - Appointment to add.</param>
 		internal void AddToSelectedAppointments(ScheduleAppointment app)
 		{
-			if (aez == null)
-				aez = new ScheduleSelectedAppointments(this);
+			if (selectedAppointments == null)
+				selectedAppointments = new ScheduleSelectedAppointments(this);
 
-			aez.Add(app);
+			selectedAppointments.Add(app);
 		}
 
 		/// <summary>
@@ -1117,7 +1117,7 @@ namespace Janus.Windows.Schedule
 		public ScheduleSelectedAppointments SelectedAppointments
 		{
 			get
-			{ return aez; }
+			{ return selectedAppointments; }
 		}
 		
 		/// <summary>
@@ -1128,12 +1128,12 @@ namespace Janus.Windows.Schedule
 		[Description("Indicates the hour time format for the Schedule")]
 		public TimeFormat TimeFormat
 		{
-			get { return afa; }
+			get { return timeFormat; }
 			set
 			{
-				if (this.afa != value)
+				if (this.timeFormat != value)
 				{
-					this.afa = value;
+					this.timeFormat = value;
 					this.PerformTimeFormatChange();
 				}
 			}

@@ -21,7 +21,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.afx;
+				return this.interval;
 			}
 			set
 			{
@@ -29,9 +29,9 @@ namespace Janus.Windows.Schedule
 				{
 					throw new InvalidEnumArgumentException();
 				}
-				if (this.afx != value)
+				if (this.interval != value)
 				{
-					if (this.zj == ScheduleView.DayView)
+					if (this.view == ScheduleView.DayView)
 					{
 						// The enum's integer value divides 60, and yy is then used as the slot
 						// length in minutes: a value of 4 gives 15. yy must be set before
@@ -39,7 +39,7 @@ namespace Janus.Windows.Schedule
 						// range is aligned.
 						this.yy = 60 / (int)value;
 						this.AlignRangeToInterval();
-						this.afx = value;
+						this.interval = value;
 						this.an();
 						this.f(null);
 						// The first visible time goes through b() so that it fits the new slot
@@ -48,8 +48,8 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						this.afx = value;
-						this.yy = 60 / (int)this.afx;
+						this.interval = value;
+						this.yy = 60 / (int)this.interval;
 					}
 					this.OnIntervalChanged(EventArgs.Empty);
 				}
@@ -87,13 +87,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.afy;
+				return this.hideSelection;
 			}
 			set
 			{
-				if (this.afy != value)
+				if (this.hideSelection != value)
 				{
-					this.afy = value;
+					this.hideSelection = value;
 					Invalidate();
 				}
 			}
@@ -131,7 +131,7 @@ namespace Janus.Windows.Schedule
 		}
 		private void ScrollToPreviousDate()
 		{
-			if (this.zj == ScheduleView.DayView)
+			if (this.view == ScheduleView.DayView)
 			{
 				this.ar();
 				return;
@@ -142,28 +142,28 @@ namespace Janus.Windows.Schedule
 			int iday = (base.k().f() - this.acm) * 7;
 
 			int dnumber = 7;
-			if (this.zj == ScheduleView.MonthView)
+			if (this.view == ScheduleView.MonthView)
 			{
 				// Month view shows ack weeks at once, so its visible span is ack * 7 days. Week
 				// view shows 7.
 				dnumber = this.ack * 7;
 			}
 
-			DateTime date = this.ze.AddDays(iday);
+			DateTime date = this.currentDate.AddDays(iday);
 			// A shift is rejected if the last visible day would fall after e(aeu) or the first
 			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
-			if (date.AddDays(dnumber - 1) > this.e(this.aeu))
+			if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 			{
 				base.k().d(this.acm);
 				return;
 			}
-			if (date < this.f(this.aev))
+			if (date < this.f(this.minDate))
 			{
 				base.k().d(this.acm);
 				return;
 			}
 			this.acm = base.k().f();
-			this.ze = this.ze.AddDays(iday);
+			this.currentDate = this.currentDate.AddDays(iday);
 			this.zn = true;
 			this.f(null);
 			Invalidate();
@@ -179,24 +179,24 @@ namespace Janus.Windows.Schedule
 				int iday = (value - this.acm) * 7;
 				int dnumber = 7;
 
-				if (this.zj == ScheduleView.MonthView)
+				if (this.view == ScheduleView.MonthView)
 				{
 					dnumber = this.ack * 7;
 				}
 
-				DateTime date = this.ze.AddDays(iday);
-				if (date.AddDays(dnumber - 1) > this.e(this.aeu))
+				DateTime date = this.currentDate.AddDays(iday);
+				if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 				{
 					base.k().d(this.acm);
 					return;
 				}
-				if (date < this.f(this.aev))
+				if (date < this.f(this.minDate))
 				{
 					base.k().d(this.acm);
 					return;
 				}
 				this.acm = value;
-				this.ze = date;
+				this.currentDate = date;
 				this.zn = true;
 				this.f(null);
 				OnScroll(EventArgs.Empty);
@@ -221,7 +221,7 @@ namespace Janus.Windows.Schedule
 		}
 		protected internal override void OnVerticalScroll(ScrollEventType eventType)
 		{
-			if (this.zj != ScheduleView.DayView)
+			if (this.view != ScheduleView.DayView)
 			{
 				if (!this.x()) return;
 				switch (eventType)
@@ -339,7 +339,7 @@ namespace Janus.Windows.Schedule
 						base.j().e(this.acq);
 						break;
 					default:
-						if (this.zj != ScheduleView.DayView)
+						if (this.view != ScheduleView.DayView)
 						{
 							base.k().e(this.acm);
 							return;
@@ -371,7 +371,7 @@ namespace Janus.Windows.Schedule
 					return;
 
 				case 0:
-					if (this.zj == ScheduleView.DayView)
+					if (this.view == ScheduleView.DayView)
 					{
 						this.ar();
 					}
@@ -381,7 +381,7 @@ namespace Janus.Windows.Schedule
 					}
 					return;
 				case 1:
-					if (this.zj != ScheduleView.DayView && !this.ContinuousScroll)
+					if (this.view != ScheduleView.DayView && !this.ContinuousScroll)
 					{
 						this.k();
 					}
@@ -403,11 +403,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.aga;
+				return this.showToolTips;
 			}
 			set
 			{
-				this.aga = value;
+				this.showToolTips = value;
 			}
 		}
 
@@ -421,7 +421,7 @@ namespace Janus.Windows.Schedule
 			// The loop runs over a copy of aez, so changes made to aez while appointments move do
 			// not break the enumeration.
 			ArrayList arrayList = new ArrayList();
-			foreach (ScheduleAppointment sa in this.aez)
+			foreach (ScheduleAppointment sa in this.selectedAppointments)
 			{
 				arrayList.Add(sa);
 			}
@@ -527,23 +527,23 @@ namespace Janus.Windows.Schedule
 					// zb. The originals go back into aez, and abp is pointed back at its original.
 					if (this.abc)
 					{
-						this.aez.a();
+						this.selectedAppointments.a();
 						foreach (ScheduleAppointment sa in this.abb)
 						{
 							sa.a(sa.aiu.StartTime, sa.aiu.EndTime, sa.aiu.Owner);
-							this.zb.Remove(sa);
+							this.appointments.Remove(sa);
 							if (sa == this.abp)
 							{
 								this.abp = sa.aiu;
 							}
-							this.aez.Add(sa.aiu);
+							this.selectedAppointments.Add(sa.aiu);
 						}
 						this.agh = true;
 						this.aaw = false;
 					}
 					else
 					{
-						foreach (ScheduleAppointment sa in this.aez)
+						foreach (ScheduleAppointment sa in this.selectedAppointments)
 						{
 							sa.c(false);
 						}
@@ -578,7 +578,7 @@ namespace Janus.Windows.Schedule
 					{
 						this.abp.EndTime = date;
 					}
-					if (this.zj == ScheduleView.MonthView)
+					if (this.view == ScheduleView.MonthView)
 					{
 						this.s();
 					}
@@ -602,7 +602,7 @@ namespace Janus.Windows.Schedule
 					{
 						this.abp.StartTime = date;
 					}
-					if (this.zj == ScheduleView.MonthView)
+					if (this.view == ScheduleView.MonthView)
 					{
 						this.s();
 					}
@@ -672,7 +672,7 @@ namespace Janus.Windows.Schedule
 							int dif = 0;
 							int difd = 0;
 							this.aba = sda.a().Date;
-							foreach (ScheduleAppointment sa in this.aez)
+							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								DateTime start = sa.ajv.Date;
 								TimeSpan ts = start.Subtract(this.abp.ajv.Date);
@@ -720,7 +720,7 @@ namespace Janus.Windows.Schedule
 								int difd = 0;
 
 								this.aba = dsa.a().Date;
-								foreach (ScheduleAppointment sa in this.aez)
+								foreach (ScheduleAppointment sa in this.selectedAppointments)
 								{
 
 									DateTime start = sa.ajv.Date;
@@ -777,11 +777,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.agc;
+				return this.addNewMode;
 			}
 			set
 			{
-				this.agc = value;
+				this.addNewMode = value;
 			}
 		}
 		private bool ShouldDataSourceValueSet(string newValue)
@@ -868,7 +868,7 @@ namespace Janus.Windows.Schedule
 						sa.Owner = CurrentOwner.Value;
 					// agl is set before zb.Add so that it is already in place while the add runs.
 					this.agl = AddAction.DoubleClick;
-					this.zb.Add(sa);
+					this.appointments.Add(sa);
 				}
 				base.OnDoubleClick(e);
 			}
@@ -910,10 +910,10 @@ namespace Janus.Windows.Schedule
 						if (CurrentOwner != null)
 							sa.Owner = CurrentOwner.Value;
 						this.agl = AddAction.Typing;
-						this.zb.Add(sa);
+						this.appointments.Add(sa);
 						// The add may not leave the appointment in zb. The steps below run only
 						// when it did.
-						if (this.zb.Contains(sa))
+						if (this.appointments.Contains(sa))
 						{
 							if (sa.ajo.TotalHours < 24)
 								this.EnsureVisible(this.abu.Start);
@@ -922,12 +922,12 @@ namespace Janus.Windows.Schedule
 							this.c(sa);
 							// Layout is redone before a(sa) looks up the appointment's button, and
 							// the typed character becomes its first text.
-							if (this.zj == ScheduleView.DayView)
+							if (this.view == ScheduleView.DayView)
 							{
 								this.a((Graphics)null);
 								this.o();
 							}
-							else if (this.zj == ScheduleView.WeekView)
+							else if (this.view == ScheduleView.WeekView)
 							{
 								this.q();
 							}
@@ -953,7 +953,7 @@ namespace Janus.Windows.Schedule
 			// Edge scrolling in day view ticks every 50 ms. Owner scrolling in the other views
 			// ticks every 500 ms.
 			int timerInterval = 50;
-			if (this.zj != ScheduleView.DayView)
+			if (this.view != ScheduleView.DayView)
 			{
 				if (this.agn && this.ag() && (this.acs & AllowAppointmentDrag.OwnerChange) != 0
 					&& this.afu.Contains(positionToCheck))
@@ -1050,7 +1050,7 @@ namespace Janus.Windows.Schedule
 
 		private void OnScrollTimerTick(object sender, EventArgs e)
 		{
-			if (this.zj != ScheduleView.DayView)
+			if (this.view != ScheduleView.DayView)
 			{
 				this.aH();
 				return;
@@ -1165,9 +1165,9 @@ namespace Janus.Windows.Schedule
 			// Otherwise the whole unit must lie between aap and aaq on the same day, on a day
 			// flagged in aag. With 8:00–17:00 and 30-minute units, 16:30 counts as working time
 			// but 16:45 does not.
-			if (date >= date.Date.Add(this.aap))
-				if ((date.Add(unitSpan) <= date.Date.Add(this.aaq)) &&
-					(this.a(date.DayOfWeek) & this.aag) != 0)
+			if (date >= date.Date.Add(this.workingHourStart))
+				if ((date.Add(unitSpan) <= date.Date.Add(this.workingHourEnd)) &&
+					(this.a(date.DayOfWeek) & this.workWeek) != 0)
 					return true;
 			return false;
 		}
@@ -1252,7 +1252,7 @@ namespace Janus.Windows.Schedule
 						{
 							TimeSpan span = dt.Subtract(this.aba);
 							this.aba = this.aba.Add(span);
-							foreach (ScheduleAppointment sa in this.aez)
+							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								if (this.ag())
 								{

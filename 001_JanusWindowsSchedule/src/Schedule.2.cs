@@ -213,7 +213,7 @@ namespace Janus.Windows.Schedule
 
 		IList IJanusFieldOwner.Fields
 		{
-			get { return this.adc; }
+			get { return this.fields; }
 		}
 		#endregion
 
@@ -221,7 +221,7 @@ namespace Janus.Windows.Schedule
 
 		IJanusFilterCondition IJanusFieldOwner.FilterCondition
 		{
-			get { return this.aej; }
+			get { return this.filterCondition; }
 
 			// The value is cast to IFilterCondition, so other implementations throw
 			// InvalidCastException.
@@ -233,7 +233,7 @@ namespace Janus.Windows.Schedule
 
 		IList IJanusFieldOwner.FormatConditions
 		{
-			get { return this.aei; }
+			get { return this.formatConditions; }
 		}
 		#endregion
 
@@ -314,11 +314,11 @@ namespace Janus.Windows.Schedule
 			int i = (base.GetScrollInfo().GetValue() - acm) * 7;
 			try
 			{
-				date = ze.AddDays(i);
+				date = currentDate.AddDays(i);
 			}
 			catch
 			{
-				date = ze;
+				date = currentDate;
 			}
 
 			// The popup is created and sized once. Later calls only change its date.
@@ -401,7 +401,7 @@ namespace Janus.Windows.Schedule
 		void CreateOwnersArray()
 		{
 			yz = new ArrayList();
-			foreach (ScheduleAppointmentOwner o in za)
+			foreach (ScheduleAppointmentOwner o in owners)
 			{
 				if (o.Visible)
 					yz.Add(o);
@@ -411,7 +411,7 @@ namespace Janus.Windows.Schedule
 		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content), Browsable(false)]
 		public ScheduleAppointmentOwnerCollection Owners
 		{
-			get { return za; }
+			get { return owners; }
 		}
 		#endregion
 
@@ -422,7 +422,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return zb;
+				return appointments;
 			}
 		}
 
@@ -431,7 +431,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return zd;
+				return recurrenceAppointments;
 			}
 		}
 
@@ -442,11 +442,11 @@ namespace Janus.Windows.Schedule
 		]
 		public DateTime Date
 		{
-			get { return ze; }
+			get { return currentDate; }
 
 			set
 			{
-				if (ze != value.Date)
+				if (currentDate != value.Date)
 				{
 					if (!CanChangeView())
 						return;
@@ -458,14 +458,14 @@ namespace Janus.Windows.Schedule
 						abz = null;
 					}
 
-					DateTime oldValue = ze;
-					ze = value.Date;
+					DateTime oldValue = currentDate;
+					currentDate = value.Date;
 					// The time part is dropped before GetCurrentDate adjusts the date.
-					ze = GetCurrentDate(ze);
+					currentDate = GetCurrentDate(currentDate);
 
 					if (View == ScheduleView.DayView)
 					{
-						zf.UpdateItems();
+						dates.UpdateItems();
 					}
 					else if (View == ScheduleView.WorkWeek)
 					{
@@ -477,7 +477,7 @@ namespace Janus.Windows.Schedule
 						// zero: 15 days forward gives 2, 10 days back gives -1. acm and the scroll
 						// value move by the same amount, so the week that DrawDateLabel works out
 						// is kept.
-						int currentViewIndex = (int)((ze.Ticks - oldValue.Ticks) / (TimeSpan.TicksPerDay * 7));
+						int currentViewIndex = (int)((currentDate.Ticks - oldValue.Ticks) / (TimeSpan.TicksPerDay * 7));
 						acm += currentViewIndex;
 						ScheduleScrollInfo scrollInfo = base.GetScrollInfo();
 						scrollInfo.SetValue(scrollInfo.GetValue() + currentViewIndex);
@@ -501,7 +501,7 @@ namespace Janus.Windows.Schedule
 		]
 		public DateCollection Dates
 		{
-			get { return zf; }
+			get { return dates; }
 		}
 
 		#region DayViewHourRanges - event handling
@@ -513,7 +513,7 @@ namespace Janus.Windows.Schedule
 		]
 		public ScheduleHourRangeCollection DayViewHourRanges
 		{
-			get { return zg; }
+			get { return hourRanges; }
 		}
 
 		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return zh;
+				return workingHoursSchema;
 			}
 		}
 		#endregion
@@ -535,7 +535,7 @@ namespace Janus.Windows.Schedule
 				return false;
 			// Dates is written only in the day layout, and only when it differs from a fresh
 			// collection.
-			return (zj == ScheduleView.DayView && !this.zf.Equals(new DateCollection(this)));
+			return (view == ScheduleView.DayView && !this.dates.Equals(new DateCollection(this)));
 		}
 
 		/// <summary>
@@ -543,9 +543,9 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public void ResetDates()
 		{
-			zf = new DateCollection(this);
+			dates = new DateCollection(this);
 			if (acf != null)
-				acf.SetCollection(zf);
+				acf.SetCollection(dates);
 			zn = true;
 			InvalidateSchedule();
 		}
@@ -554,12 +554,12 @@ namespace Janus.Windows.Schedule
 		{
 			if (adf != null)
 				return false;
-			return zg.Count > 0;
+			return hourRanges.Count > 0;
 		}
 
 		public void ResetDayViewHourRange()
 		{
-			zg.Clear();
+			hourRanges.Clear();
 			base.Invalidate();
 		}
 		#endregion
@@ -696,13 +696,13 @@ namespace Janus.Windows.Schedule
 		public ScheduleView View
 		{
 
-			get { return zk; }
+			get { return view; }
 			set
 			{
 				// Undefined values are rejected before anything changes.
 				if (!Enum.IsDefined(typeof(ScheduleView), value))
 					throw new InvalidEnumArgumentException();
-				if (zk != value)
+				if (view != value)
 				{
 					acp = true;
 					if (!CanChangeView())
@@ -716,7 +716,7 @@ namespace Janus.Windows.Schedule
 					#endregion
 					DateTime dt;
 					#region -> Store the DayStart, DayEnd
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						#region -> Helper
 						if (acf != null)
@@ -734,7 +734,7 @@ namespace Janus.Windows.Schedule
 						// Appointments are re-sorted for the target layout before the selected
 						// range is taken from abu.
 						ScheduleAppointmentDateComparer ds = new ScheduleAppointmentDateComparer();
-						zb.InternalArrayList.Sort(ds);
+						appointments.InternalArrayList.Sort(ds);
 						dt = abu.Start;
 						DateTime startdate = dt.Date;
 
@@ -769,21 +769,21 @@ namespace Janus.Windows.Schedule
 					{
 						// Keeps the first date within the aev to aeu dates before the range is
 						// rebuilt.
-						if (ze < aev.Date)
-							this.ze = this.aev.Date;
+						if (currentDate < minDate.Date)
+							this.currentDate = this.minDate.Date;
 
-						if (ze > aeu.Date)
-							this.ze = this.aeu.Date;
+						if (currentDate > maxDate.Date)
+							this.currentDate = this.maxDate.Date;
 
 						ScheduleAppointmentTimeComparer ds2 = new ScheduleAppointmentTimeComparer();
-						zb.InternalArrayList.Sort(ds2);
+						appointments.InternalArrayList.Sort(ds2);
 
 						dt = abu.Start;
 						DateTime dt2 = dt.Date;
 
 						if (value == ScheduleView.DayView)
 						{
-							dt2 = dt2.Add(aap);
+							dt2 = dt2.Add(workingHourStart);
 							aca = dt2;
 							abn = dt2;
 							this.SetDateRange(new DateRange(dt2, dt2.AddMinutes(this.yy)));
@@ -798,7 +798,7 @@ namespace Janus.Windows.Schedule
 					#endregion
 					BuildTimeRangeList();
 					if (value == ScheduleView.DayView || value == ScheduleView.WeekView)
-						this.zf.UpdateItems();
+						this.dates.UpdateItems();
 
 					#region -> Set the workWeek property
 					// WorkWeek is laid out as a day view. zk keeps WorkWeek as the public value,
@@ -807,30 +807,30 @@ namespace Janus.Windows.Schedule
 					{
 						this.zi = true;
 						value = ScheduleView.DayView;
-						this.zk = ScheduleView.WorkWeek;
+						this.view = ScheduleView.WorkWeek;
 						this.zn = true;
 						afv = true;
-						zj = value;
-						this.UpdateWorkWeek(ze);
+						view = value;
+						this.UpdateWorkWeek(currentDate);
 					}
 					else
 					{
 						this.zi = false;
-						this.zk = value;
+						this.view = value;
 					}
 					#endregion
-					zj = value;
+					view = value;
 					EventArgs e = new EventArgs();
 					zn = true;
 					CalculateLayout();
 					InvalidateSchedule();
-					if (zj != ScheduleView.DayView)
+					if (view != ScheduleView.DayView)
 					{
 						UpdateViewDates();
 					}
-					else if (zk == ScheduleView.DayView)
+					else if (view == ScheduleView.DayView)
 					{
-						zf.UpdateItems(ze);
+						dates.UpdateItems(currentDate);
 						CreateDayArea();
 					}
 
@@ -918,7 +918,7 @@ namespace Janus.Windows.Schedule
 		{
 			// Outside the day layout one list is sorted by time. In the day layout each group is
 			// sorted by date.
-			if (zj != ScheduleView.DayView)
+			if (view != ScheduleView.DayView)
 			{
 				ScheduleAppointmentTimeComparer sc = new ScheduleAppointmentTimeComparer();
 				zs.Sort(sc);
@@ -942,7 +942,7 @@ namespace Janus.Windows.Schedule
 				if (!base.Created)
 					return;
 				// One slot array per column, afx * 24 entries long.
-				int renderDuration = (int)afx * 24;
+				int renderDuration = (int)interval * 24;
 				bool hasBottomHidden = false;
 				bool hasTopHidden = false;
 
@@ -999,7 +999,7 @@ namespace Janus.Windows.Schedule
 					{
 						// When aam is set, appointments lasting 24 hours or more are left out of
 						// the timed area.
-						if (aam)
+						if (showAllDayArea)
 						{
 							if (a2.Duration.TotalHours >= 24d)
 								continue;
@@ -1091,12 +1091,12 @@ namespace Janus.Windows.Schedule
 				{
 					// The top arrow uses direction 1 and the bottom arrow -1, both 24 px in from
 					// ach.
-					this.DrawArrows(zf[0], 1, new Rectangle(ach - 24, zo + 2, 20, 8), HiddenAppointmentMode.Manual);
+					this.DrawArrows(dates[0], 1, new Rectangle(ach - 24, zo + 2, 20, 8), HiddenAppointmentMode.Manual);
 				}
 
 				if (hasBottomHidden)
 				{
-					this.DrawArrows(zf[0], -1, new Rectangle(ach - 24, GetViewHeight() - 9, 20, 8), HiddenAppointmentMode.Manual);
+					this.DrawArrows(dates[0], -1, new Rectangle(ach - 24, GetViewHeight() - 9, 20, 8), HiddenAppointmentMode.Manual);
 				}
 
 				DrawLines();
@@ -1156,7 +1156,7 @@ namespace Janus.Windows.Schedule
 				// Each day with hidden appointments gets an arrow at the bottom right of its
 				// canvas.
 				if (owner.HasHiddenAppointments())
-					this.DrawArrows(owner.Date, -1, new Rectangle(owner.canvas.Right - 21, owner.canvas.Bottom - 9, 20, 8), aes);
+					this.DrawArrows(owner.Date, -1, new Rectangle(owner.canvas.Right - 21, owner.canvas.Bottom - 9, 20, 8), hiddenAppointmentMode);
 			}
 			BuildTimeRangeList();
 			aeq = 0;
@@ -1234,7 +1234,7 @@ namespace Janus.Windows.Schedule
 
 					UpcomingAppointment nextAp = GetMutableAppointment(appointment);
 					if (nextAp != null)
-						if (day.Date < zf[zf.Count - 1].Date && day.Date < appointment.EndTimeValue.Date)
+						if (day.Date < dates[dates.Count - 1].Date && day.Date < appointment.EndTimeValue.Date)
 							AutoResizeTimeLine(nextAp, day.Date.AddDays(1));
 					return;
 				}
@@ -1365,14 +1365,14 @@ namespace Janus.Windows.Schedule
 		public HourEvenOdd HourEvenOdd
 		{
 
-			get { return zq; }
+			get { return hourEvenOdd; }
 			set
 			{
 				if (!Enum.IsDefined(typeof(HourEvenOdd), value))
 					throw new InvalidEnumArgumentException();
-				if (zq != value)
+				if (hourEvenOdd != value)
 				{
-					zq = value;
+					hourEvenOdd = value;
 					this.Invalidate();
 				}
 			}

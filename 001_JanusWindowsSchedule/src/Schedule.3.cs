@@ -48,9 +48,9 @@ namespace Janus.Windows.Schedule
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
            	// passes afi.
            	if(!IsResourceAware && CurrentOwner != null)
-           		zt = zb.Find(range, false, afi);
+           		zt = appointments.Find(range, false, afi);
            	else
-           		zt = zb.Find(range, false);
+           		zt = appointments.Find(range, false);
            }
            else
            {
@@ -328,16 +328,16 @@ namespace Janus.Windows.Schedule
         	// Near the end of the allowed range the week is not built here; Date is moved back
         	// instead. With a span longer than 7 days it moves to seven days before EndDay(aeu),
         	// otherwise to FirstDay(aev).
-        	if(d.AddDays(7) > EndDay(aeu))
+        	if(d.AddDays(7) > EndDay(maxDate))
         	{
-        		if((EndDay(aeu)).Subtract(FirstDay(aev)).TotalDays > 7)
+        		if((EndDay(maxDate)).Subtract(FirstDay(minDate)).TotalDays > 7)
         		{
-        			Date = EndDay(aeu.AddDays(-7));
+        			Date = EndDay(maxDate.AddDays(-7));
         			return;
         		}
-        		else if(Date != FirstDay(aev))
+        		else if(Date != FirstDay(minDate))
         		{
-        			Date = FirstDay(aev);
+        			Date = FirstDay(minDate);
         			return;
         		}
         	}            
@@ -367,27 +367,27 @@ namespace Janus.Windows.Schedule
             d = d.Date.AddDays(-diff);
             
             DateTime end = d.AddDays(7);           
-            zf.Clear();
+            dates.Clear();
             for(;d < end;d = d.AddDays(1))
             {                
                 // Only days in WorkWeek are kept, so zf can have gaps and can hold fewer than
                 // seven days. The Contains check prevents duplicates.
                 if ((GetDay(d.DayOfWeek) & WorkWeek) == 0
-                    || zf.Contains(d.Date))
+                    || dates.Contains(d.Date))
                     continue;
-                zf.Add(d);
+                dates.Add(d);
             }            
             // This needs at least one of the seven days to match WorkWeek; the WorkWeek setter
             // rejects None.
-            ze = zf[0];
+            currentDate = dates[0];
             acp = true;
             OnDatesChanged(EventArgs.Empty);
         }
                 
         private bool HasInvalidWorkWeek()
         {
-        	if(zj == ScheduleView.DayView)
-	            foreach(DateTime d in zf)            
+        	if(view == ScheduleView.DayView)
+	            foreach(DateTime d in dates)            
 	                if ((GetDay(d.DayOfWeek) & WorkWeek) == 0)                    
 	                    return false;            
             return false;
@@ -397,10 +397,10 @@ namespace Janus.Windows.Schedule
 		{
 			// zf must hold at least one date. This returns true only for consecutive days, such as
 			// Monday to Friday; Monday and Wednesday alone return false.
-			DateTime d = this.zf[0];
-			for(int i = 1;i<this.zf.Count;i++)
+			DateTime d = this.dates[0];
+			for(int i = 1;i<this.dates.Count;i++)
 			{
-				DateTime d1 = this.zf[i];
+				DateTime d1 = this.dates[i];
 				if(d1 != d.AddDays(1))
 					return false;
 				d = d.AddDays(1);
@@ -414,8 +414,8 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if(zf.Count > 0)
-					return new DateRange(zf[0],zf[zf.Count - 1]);
+				if(dates.Count > 0)
+					return new DateRange(dates[0],dates[dates.Count - 1]);
 				// When no dates are shown, both ends are MinValue.
 				return new DateRange(DateTime.MinValue,DateTime.MinValue);
 			}
@@ -429,7 +429,7 @@ namespace Janus.Windows.Schedule
                 if (aae != value)
                 {
                     aae = value;
-                    if (zj == ScheduleView.DayView)
+                    if (view == ScheduleView.DayView)
                         UpdateLayout();
                 }
             }
@@ -463,7 +463,7 @@ namespace Janus.Windows.Schedule
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when month view is showing.
                     UpdateFonts();
-                    if (zj == ScheduleView.MonthView)
+                    if (view == ScheduleView.MonthView)
                         UpdateLayout();
                 }
             }
@@ -489,22 +489,22 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return this.aag;
+                return this.workWeek;
             }
             set
             {
-            	if(this.aag != value)
+            	if(this.workWeek != value)
             	{
 	                // None is rejected because at least one working day is needed to build the
 	                // displayed week.
 	                if (value == ScheduleDayOfWeek.None)
 	                    throw new ArgumentException();
-	                this.aag = value;
+	                this.workWeek = value;
 	                // When zi is set, the displayed dates are rebuilt from ze and marked for
 	                // re-arranging.
 	                if(zi)
 	                {
-		                SetDate(ze);
+		                SetDate(currentDate);
 		                zn = true;
 		            }
 		            UpdateLayout();
@@ -516,9 +516,9 @@ namespace Janus.Windows.Schedule
         {            
             // Collections and the filter are cleared first, then every style is reset, and the
             // layout is rebuilt once at the end.
-            adc.Clear();
-            za.Clear();            
-            aei.Clear();
+            fields.Clear();
+            owners.Clear();            
+            formatConditions.Clear();
             FilterCondition = null;
             agt.Clear();
             
@@ -544,12 +544,12 @@ namespace Janus.Windows.Schedule
         [Description("The first day of the week as displayed in the Schedule")]
         public ScheduleDayOfWeek FirstDayOfWeek
         {
-            get { return aai; }
+            get { return firstDayOfWeek; }
             set
             {
-               if(this.aai != value)
+               if(this.firstDayOfWeek != value)
                {
-               	aai = value;
+               	firstDayOfWeek = value;
                	// Both aai and aah take the new value.
                	aah = value;
                 UpdateLayout();
@@ -583,7 +583,7 @@ namespace Janus.Windows.Schedule
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when week view is showing.
                     UpdateFonts();
-                    if (zj == ScheduleView.WeekView)
+                    if (view == ScheduleView.WeekView)
                         UpdateLayout();
                 }
             }
@@ -602,7 +602,7 @@ namespace Janus.Windows.Schedule
         public ScheduleAppointment[] GetAppointmentsFromDate(DateTime date)
         {
             // An empty result gives a zero-length array.
-            ArrayList el = zb.Find(date);
+            ArrayList el = appointments.Find(date);
             ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
             
             int i = 0;
@@ -616,7 +616,7 @@ namespace Janus.Windows.Schedule
                 
         public ScheduleAppointment[] GetAppointmentsFromRange(DateRange range)
         {
-            ArrayList el = zb.Find(range);
+            ArrayList el = appointments.Find(range);
             ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
             int i = 0;
             foreach (ScheduleAppointment app in el)
@@ -633,7 +633,7 @@ namespace Janus.Windows.Schedule
         	// Otherwise it is ignored and all appointments in the range are returned.
         	if(IsResourceAware)
 	        {
-	            ArrayList el = zb.Find(range, owner.Value);                       
+	            ArrayList el = appointments.Find(range, owner.Value);                       
 	            ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
 	            int i = 0;
 	            foreach (ScheduleAppointment app in el)
@@ -675,7 +675,7 @@ namespace Janus.Windows.Schedule
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when day view is showing.
                     UpdateFonts();
-                    if (zj == ScheduleView.DayView)
+                    if (view == ScheduleView.DayView)
                         UpdateLayout();
                 }
             }
@@ -696,17 +696,17 @@ namespace Janus.Windows.Schedule
             base.OnParentFontChanged(e);
             // This only reacts when the current view inherits its font; an explicitly set font is
             // unaffected.
-            if(this.aak == null && this.zj == ScheduleView.DayView)
+            if(this.aak == null && this.view == ScheduleView.DayView)
             {
                 UpdateFonts();
                 UpdateLayout();
             }
-            else if(this.aaj == null && this.zj == ScheduleView.WeekView)
+            else if(this.aaj == null && this.view == ScheduleView.WeekView)
             {
                 UpdateFonts();
                 UpdateLayout();
             }
-            else if(this.aaf == null && this.zj == ScheduleView.MonthView)
+            else if(this.aaf == null && this.view == ScheduleView.MonthView)
             {
                 UpdateFonts();
                 UpdateLayout();
@@ -737,18 +737,18 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return aam;
+                return showAllDayArea;
             }
             set
             {
-                if (this.aam != value)
+                if (this.showAllDayArea != value)
                 {
-                    this.aam = value;
+                    this.showAllDayArea = value;
                 	
                     // zo is reset so UpdateFonts recomputes the header height for the new setting.
                     zo = 0;
 
-                    if(zj == ScheduleView.DayView)
+                    if(view == ScheduleView.DayView)
                     {
                         zn = true;
                         UpdateLayout();
@@ -779,7 +779,7 @@ namespace Janus.Windows.Schedule
                 	aan = value;
 	                // The first visible time is adjusted to stay inside the new hour range.
 	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
-	                if(zj == ScheduleView.DayView)
+	                if(view == ScheduleView.DayView)
 	                    UpdateLayout();
                 }
             }
@@ -805,7 +805,7 @@ namespace Janus.Windows.Schedule
                 {
                 	aao = value;
 	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
-	                if(this.zj == ScheduleView.DayView)
+	                if(this.view == ScheduleView.DayView)
 	                    UpdateLayout();
                 }
             }
@@ -816,25 +816,25 @@ namespace Janus.Windows.Schedule
         [Category("Dates/Times")]        
         public TimeSpan WorkStartTime
         {
-            get { return aap; }
+            get { return workingHourStart; }
             set
             {
-            	if(value != aap)
+            	if(value != workingHourStart)
             	{
-		            aap = value;
+		            workingHourStart = value;
 		            
 		            DateTime app = abu.Start;
 		            
 		            // SetTimeInterval is called again only when abu spans exactly one yy-minute
 		            // slot starting at the new work start time.
-		            if(app.TimeOfDay == aap)
+		            if(app.TimeOfDay == workingHourStart)
 		            {
 		            	app = abu.End;
-		            	if(app.TimeOfDay == this.aap.Add(new TimeSpan(0,yy,0)))
+		            	if(app.TimeOfDay == this.workingHourStart.Add(new TimeSpan(0,yy,0)))
 		            	{
 		            		app = abu.Start;
 		            		app = app.Date;
-		            		DateTime start = app.Add(aap);
+		            		DateTime start = app.Add(workingHourStart);
 		            		app = abu.Start;
 		            		SetTimeInterval(start,app.AddMinutes(yy));
 		            	}
@@ -860,12 +860,12 @@ namespace Janus.Windows.Schedule
         [Category("Dates/Times")]        
         public TimeSpan WorkEndTime
         {
-            get { return aaq; }
+            get { return workingHourEnd; }
             set
             {
-                if(aaq!=value)
+                if(workingHourEnd!=value)
                 {
-                	aaq = value;
+                	workingHourEnd = value;
                 	UpdateLayout(); 
                 }
             }
@@ -885,9 +885,9 @@ namespace Janus.Windows.Schedule
         {
             Font f = null;
             
-            if(this.zj == ScheduleView.DayView)
+            if(this.view == ScheduleView.DayView)
                 f = DayFont;
-            else if (this.zj == ScheduleView.WeekView)
+            else if (this.view == ScheduleView.WeekView)
                 f = WeekFont;
             else
                 f = MonthFont;
@@ -914,15 +914,15 @@ namespace Janus.Windows.Schedule
             
             this.aar = this.aas;
 
-            if(this.zj == ScheduleView.DayView)
+            if(this.view == ScheduleView.DayView)
             {
-                int visibleGroupsCount = (int)this.afx * (this.DayEndHour - this.DayStartHour);
+                int visibleGroupsCount = (int)this.interval * (this.DayEndHour - this.DayStartHour);
                 // zo is only computed while it is 0; the ShowAllDayArea setter resets it to 0.
                 // Without the all-day area it is one row; with it, it is two rows plus 2.
                 // Resource-aware display with agn adds one more row.
                 if(this.zo == 0)
                 {
-                    if(!this.aam)
+                    if(!this.showAllDayArea)
                     {
                         this.zo = this.aas;
                         if(IsResourceAware && agn)
@@ -946,7 +946,7 @@ namespace Janus.Windows.Schedule
         
         public void EnsureVisible(DateTime date, ScheduleAppointmentOwner owner)
         {            
-            if (!zf.Contains(date.Date))
+            if (!dates.Contains(date.Date))
             {
                 // The control redraws right away so the row and column checks below run against
                 // the new dates.
@@ -957,7 +957,7 @@ namespace Janus.Windows.Schedule
                 }
             }            
             
-            if(zj == ScheduleView.DayView)
+            if(view == ScheduleView.DayView)
             {
                 // This is the row index from the visible start hour in yy-minute slots. For
                 // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
@@ -1015,13 +1015,13 @@ namespace Janus.Windows.Schedule
                 EnsureVisible(date, afi);
                 return;
             }            				
-            if (!zf.Contains(date.Date))
+            if (!dates.Contains(date.Date))
             {
                 Date = date;
                 zn = true;
             }
             
-            if(zj == ScheduleView.DayView)
+            if(view == ScheduleView.DayView)
             {
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.aan * 60)/yy;
                 int vcount = (ClientRectangle.Height - zo)/aar;                               
@@ -1042,9 +1042,9 @@ namespace Janus.Windows.Schedule
         public void EnsureVisible(TimeSpan time)
         {
             // The time is applied to the first displayed date, and only in DayView.
-            if(zj == ScheduleView.DayView && zf.Count > 0)
+            if(view == ScheduleView.DayView && dates.Count > 0)
             {
-            	EnsureVisible(zf[0].Add(time));
+            	EnsureVisible(dates[0].Add(time));
             }
         }
 
@@ -1114,7 +1114,7 @@ namespace Janus.Windows.Schedule
                 // This is a snapshot of the selection with editing ended, used for every
                 // write-back below.
                 ArrayList ss = new ArrayList();
-                foreach(ScheduleAppointment s in aez)
+                foreach(ScheduleAppointment s in selectedAppointments)
                 {
                     s.Editing = false;
                     ss.Add(s);
@@ -1126,7 +1126,7 @@ namespace Janus.Windows.Schedule
                     abi = false;
                     foreach(ScheduleAppointment app in this.abb)
                     {
-                        zb.Remove(app);
+                        appointments.Remove(app);
                         zc.Remove(app);
                     }
                     
@@ -1134,7 +1134,7 @@ namespace Janus.Windows.Schedule
                     
                     foreach(ScheduleAppointment app in this.abb)
                     {
-                        zb.Add(app);
+                        appointments.Add(app);
                     }                
                 }
                 else if(abb != null)
@@ -1191,7 +1191,7 @@ namespace Janus.Windows.Schedule
 
                     // In DayView the move targets the dragged appointment's owner; in other views
                     // it targets CurrentOwner.
-                    if (zj != ScheduleView.DayView)
+                    if (view != ScheduleView.DayView)
                     {
                         MoveSelected(durat, CurrentOwner);
                     }

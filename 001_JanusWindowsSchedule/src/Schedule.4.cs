@@ -79,7 +79,7 @@ namespace Janus.Windows.Schedule
         {
             // Matching is by reference or by Equals, so a null value finds an owner whose Value is
             // null. The first match wins.
-            foreach (ScheduleAppointmentOwner owner in za)
+            foreach (ScheduleAppointmentOwner owner in owners)
                 if (owner.Value == value || owner.Value != null && owner.Value.Equals(value))
                     return owner;
             return null;
@@ -121,7 +121,7 @@ namespace Janus.Windows.Schedule
                 {
                     e.UseDefaultCursors = false;
 
-                    if(zj == ScheduleView.SingleDay)
+                    if(view == ScheduleView.SingleDay)
                     {
                         this.SetDefaultCursor(Cursors.SizeNS);
                     }
@@ -151,7 +151,7 @@ namespace Janus.Windows.Schedule
                 if (this.aav.IsEmpty)
                 {
                     if(GetAreaStyle(ScheduleArea.GridLine) == Janus.Windows.Schedule.VisualStyle.Office2003 &&
-                        this.zj == ScheduleView.SingleDay)
+                        this.view == ScheduleView.SingleDay)
                         return Color.FromArgb(246, 219, 162);
                     
                     return SystemColors.ControlDark;
@@ -193,13 +193,13 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return this.abk;
+                return this.timeHintOnAppointments;
             }
             set
             {
-                if(this.abk != value)
+                if(this.timeHintOnAppointments != value)
                 {
-                    this.abk= value;
+                    this.timeHintOnAppointments= value;
                     this.Invalidate();
                 }
             }
@@ -211,7 +211,7 @@ namespace Janus.Windows.Schedule
             // cast throws.
             if (this.abp.startDate == this.aax)
                 foreach (DateTime day in appointments)
-                    if (!this.zf.Contains(day))
+                    if (!this.dates.Contains(day))
                         return true;
             return false;
         }
@@ -265,7 +265,7 @@ namespace Janus.Windows.Schedule
 
             // The time scale rows are recalculated before RecalculateLayout runs, so the layout
             // uses the new font.
-            if (this.zj == ScheduleView.SingleDay)
+            if (this.view == ScheduleView.SingleDay)
                 this.CalculateTimeScaleRows();
 
             this.RecalculateLayout();
@@ -308,7 +308,7 @@ namespace Janus.Windows.Schedule
             {
                 DateTime start;
                 DateTime end;
-                if (this.zj == ScheduleView.SingleDay)
+                if (this.view == ScheduleView.SingleDay)
                 {
                     DateTime now;
                     if (keyData == Keys.Up || keyData == Keys.Down)
@@ -343,7 +343,7 @@ namespace Janus.Windows.Schedule
                             // Moving Left into a date outside zf steps the view back. In WorkWeek
                             // the selection is then rebuilt on the last date of zf, with the same
                             // time of day and the same length.
-                            if (!this.zf.Contains(end.Date))
+                            if (!this.dates.Contains(end.Date))
                             {
                                 this.MovePrevious();
                                 //we need to remake the following computations
@@ -352,7 +352,7 @@ namespace Janus.Windows.Schedule
                                     try
                                     {
                                         TimeSpan newStartDelta = end.Subtract(start);
-                                        now = this.zf[this.zf.Count - 1].Date;
+                                        now = this.dates[this.dates.Count - 1].Date;
                                         start = now.Add(start.TimeOfDay);
                                         end = start.Add(newStartDelta);
                                     }
@@ -363,14 +363,14 @@ namespace Janus.Windows.Schedule
                             }
                         }
                         else
-                            if (!this.zf.Contains(start.Date))
+                            if (!this.dates.Contains(start.Date))
                             {
                                 this.MoveNext();
                                 //we need to remake the following computations
                                 if (this.View == ScheduleView.WorkWeek)
                                 {
                                     TimeSpan newStartDelta = end.Subtract(start);
-                                    now = this.ze.Date;
+                                    now = this.currentDate.Date;
                                     start = now.Add(start.TimeOfDay);
                                     end = start.Add(newStartDelta);
                                 }
@@ -386,11 +386,11 @@ namespace Janus.Windows.Schedule
 
                 // Moves that would leave the aev to aeu range are dropped, and the selection stays
                 // as it was.
-                if (start < this.aev)
+                if (start < this.minDate)
                 {
                     return;
                 }
-                if (end.Date > this.aeu)
+                if (end.Date > this.maxDate)
                 {
                     return;
                 }
@@ -410,7 +410,7 @@ namespace Janus.Windows.Schedule
         private void HandleMenu(Keys keyData)
         {
             #region Normal selection
-            if (this.zj != ScheduleView.SingleDay)
+            if (this.view != ScheduleView.SingleDay)
             {
                 switch (keyData)
                 {
@@ -475,7 +475,7 @@ namespace Janus.Windows.Schedule
 
                     int dayColumnWithAppointment = 0;
                     bool found = false;
-                    foreach (DateTime day in zf)
+                    foreach (DateTime day in dates)
                     {
                         if (day.Date == abu.Start.Date)
                         {
@@ -563,21 +563,21 @@ namespace Janus.Windows.Schedule
                 return;
             
             // Delete needs abq set and agf clear.
-            if (e.KeyData == Keys.Delete && this.abq && !this.agf)
+            if (e.KeyData == Keys.Delete && this.allowDelete && !this.agf)
             {
-                for (int appointmentIndex = 0; appointmentIndex < this.aez.Count; appointmentIndex++)
+                for (int appointmentIndex = 0; appointmentIndex < this.selectedAppointments.Count; appointmentIndex++)
                 {
-                    ScheduleAppointment selectedAppointment = this.aez[appointmentIndex];
+                    ScheduleAppointment selectedAppointment = this.selectedAppointments[appointmentIndex];
                     selectedAppointment.Delete();
                     // Delete can remove the appointment from aez. The index is then stepped back
                     // so the item that slides into this slot is not skipped, and whatever remains
                     // is cleared after the loop.
-                    if (!this.aez.Contains(selectedAppointment))
+                    if (!this.selectedAppointments.Contains(selectedAppointment))
                     {
                         appointmentIndex--;
                     }
                 }
-                this.aez.Clear();
+                this.selectedAppointments.Clear();
                 Invalidate();
                 return;
             }
@@ -589,7 +589,7 @@ namespace Janus.Windows.Schedule
                 switch (e.KeyData)
                 {
                     case Keys.Left:
-                        if (this.zj == ScheduleView.WeekView)
+                        if (this.view == ScheduleView.WeekView)
                         {
                             DayColumn scale = this.GetDayColumn(this.abn.Date);
                             if (scale != null)
@@ -605,7 +605,7 @@ namespace Janus.Windows.Schedule
                         }
                         else
                         {
-                            if (this.zj == ScheduleView.SingleDay)
+                            if (this.view == ScheduleView.SingleDay)
                             {
                                 DayColumn dayColumn;
 
@@ -647,7 +647,7 @@ namespace Janus.Windows.Schedule
                         }
                         break;
                     case Keys.Right:
-                        if (this.zj == ScheduleView.WeekView)
+                        if (this.view == ScheduleView.WeekView)
                         {
                             DayColumn scale = this.GetDayColumn(this.abn.Date);
                             if (scale != null)
@@ -660,7 +660,7 @@ namespace Janus.Windows.Schedule
                         }
                         else
                         {
-                            if (this.zj == ScheduleView.SingleDay)
+                            if (this.view == ScheduleView.SingleDay)
                             {
                                 DayColumn dayColumn;
 
@@ -701,11 +701,11 @@ namespace Janus.Windows.Schedule
                     case Keys.Up:
                         // Up and Down step a week in the month view, a day in the week view, and
                         // yy minutes in the other views.
-                        if (this.zj == ScheduleView.MonthView)
+                        if (this.view == ScheduleView.MonthView)
                         {
                             delta = new TimeSpan(-7, 0, 0, 0);
                         }
-                        else if (this.zj == ScheduleView.WeekView)
+                        else if (this.view == ScheduleView.WeekView)
                         {
                             delta = new TimeSpan(-1, 0, 0, 0);
                         }
@@ -715,11 +715,11 @@ namespace Janus.Windows.Schedule
                         }
                         break;
                     case Keys.Down:
-                        if (this.zj == ScheduleView.MonthView)
+                        if (this.view == ScheduleView.MonthView)
                         {
                             delta = new TimeSpan(7, 0, 0, 0);
                         }
-                        else if (this.zj == ScheduleView.WeekView)
+                        else if (this.view == ScheduleView.WeekView)
                         {
                             delta = new TimeSpan(1, 0, 0, 0);
                         }
@@ -738,34 +738,34 @@ namespace Janus.Windows.Schedule
         private void EnsureSelectionDateRange()
         {
             // The selection is clamped into aev..aeu before it is clipped to the shown days.
-            if (this.abu.Start < this.aev)
+            if (this.abu.Start < this.minDate)
             {
-                this.SetSelectionDateRange(this.aev, this.SelectedDays.End);
+                this.SetSelectionDateRange(this.minDate, this.SelectedDays.End);
             }
-            if (this.abu.End.Date > this.aeu)
+            if (this.abu.End.Date > this.maxDate)
             {
-                this.SetSelectionDateRange(this.SelectedDays.Start, this.aeu);
+                this.SetSelectionDateRange(this.SelectedDays.Start, this.maxDate);
             }
 
             // Skipped when zf is empty or abm is set.
-            if (this.zf.Count > 0 && !this.abm)
+            if (this.dates.Count > 0 && !this.abm)
             {
                 // If aca's date is not shown, aca moves to the first shown day, but never before
                 // aev. The single-day view keeps aca's time of day and a yy-minute span.
-                if (!this.zf.Contains(this.aca.Date))
+                if (!this.dates.Contains(this.aca.Date))
                 {
-                    if (this.zj != ScheduleView.SingleDay)
+                    if (this.view != ScheduleView.SingleDay)
                     {
-                        if (this.zf[0] >= this.aev)
-                            this.aca = this.zf[0];
+                        if (this.dates[0] >= this.minDate)
+                            this.aca = this.dates[0];
                         else
-                            this.aca = this.aev.Date;
+                            this.aca = this.minDate.Date;
                         
                         this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddDays(1)));
                     }
                     else
                     {
-                        this.aca = this.zf[0].Add(this.aca.TimeOfDay);
+                        this.aca = this.dates[0].Add(this.aca.TimeOfDay);
                         this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
                     }
                     this.abn = this.aca;
@@ -775,16 +775,16 @@ namespace Janus.Windows.Schedule
                     DateTime start = this.abu.Start;
                     DateTime end = this.SelectedDays.End;
 
-                    if (!this.zf.Contains(this.abu.Start.Date))
+                    if (!this.dates.Contains(this.abu.Start.Date))
                     {
-                        start = this.zf[0];
+                        start = this.dates[0];
                     }
-                    if (!this.zf.Contains(this.abu.End.Date))
+                    if (!this.dates.Contains(this.abu.End.Date))
                     {
                         // The end is exclusive, so it is the day after the last shown date. For
                         // example, a last shown date of the 14th gives an end of the 15th at
                         // 00:00.
-                        end = this.zf[this.zf.Count - 1].AddDays(1);
+                        end = this.dates[this.dates.Count - 1].AddDays(1);
                     }
 
                     this.SetSelectionDateRange(start, end);
@@ -897,7 +897,7 @@ namespace Janus.Windows.Schedule
                 {
                     dayColumn = this.acj.GetItemByScaleIndex(index);
 
-                    if (this.zj == ScheduleView.SingleDay)
+                    if (this.view == ScheduleView.SingleDay)
                     {
                         if (this.agu)
                             this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
@@ -1087,7 +1087,7 @@ namespace Janus.Windows.Schedule
 
             if (nextAppointmentRectangle != null)
             {
-                this.aez.Reset();
+                this.selectedAppointments.Reset();
                 ScheduleAppointment newTaskRef = nextAppointmentRectangle.GetAppointment();
                 this.abt = newTaskRef;
                 newTaskRef.Selected = true;
@@ -1107,7 +1107,7 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                this.aez.Clear();
+                this.selectedAppointments.Clear();
                 this.abt = null;
                 this.abz = null;
                 // The sound plays only when appointments were found but none lay in the direction
@@ -1126,7 +1126,7 @@ namespace Janus.Windows.Schedule
             if (keyData == Keys.Tab)
                 isValid = true;
 
-            if (this.zj == ScheduleView.SingleDay)
+            if (this.view == ScheduleView.SingleDay)
             {
                 if (this.SelectNextAppointmentRow(isValid))
                     return true;
@@ -1150,7 +1150,7 @@ namespace Janus.Windows.Schedule
 
                     if (nextAppointmentRectangle != null)
                     {
-                        this.aez.Reset();
+                        this.selectedAppointments.Reset();
                         this.abt = nextAppointmentRectangle.GetAppointment();
                         nextAppointmentRectangle.GetAppointment().Selected = true;
                         // The editor opens only when act is set; selecting and scrolling happen
@@ -1163,7 +1163,7 @@ namespace Janus.Windows.Schedule
                     }
                     else
                     {
-                        this.aez.Clear();
+                        this.selectedAppointments.Clear();
                         this.abt = null;
                         this.abz = null;
                     }

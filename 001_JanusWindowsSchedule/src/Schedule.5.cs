@@ -27,7 +27,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (keyData == Keys.F4 && ag() && agn && zj != ScheduleView.DayView)
+				if (keyData == Keys.F4 && ag() && agn && view != ScheduleView.DayView)
 				{
 					aH();
 					return true;
@@ -35,7 +35,7 @@ namespace Janus.Windows.Schedule
 				int num;
 				if (keyData == Keys.PageUp)
 				{
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						k().d(k().f() - k().c());
 					}
@@ -56,7 +56,7 @@ namespace Janus.Windows.Schedule
 				int num2;
 				if (keyData == Keys.PageDown)
 				{
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						k().d(k().f() + k().c());
 					}
@@ -82,17 +82,17 @@ namespace Janus.Windows.Schedule
 					dateTime = abu.Start;
 					dateTime2 = dateTime.Date;
 					dateTime3 = DateTime.MinValue;
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
 						// 30, the slot is 16:30–17:00.
-						dateTime3 = dateTime2.Add(aaq.Subtract(new TimeSpan(0, yy, 0)));
+						dateTime3 = dateTime2.Add(workingHourEnd.Subtract(new TimeSpan(0, yy, 0)));
 						a(new DateRange(dateTime3, dateTime3.AddMinutes(yy)));
 						EnsureVisible(dateTime3);
 					}
-					else if (zj == ScheduleView.WeekView)
+					else if (view == ScheduleView.WeekView)
 					{
-						dateTime = ze;
+						dateTime = currentDate;
 						dateTime3 = dateTime.Date.AddDays(6.0);
 						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
 					}
@@ -116,15 +116,15 @@ namespace Janus.Windows.Schedule
 					dateTime = abu.Start;
 					dateTime4 = dateTime.Date;
 					dateTime5 = DateTime.MinValue;
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
-						dateTime5 = dateTime4.Add(aap);
+						dateTime5 = dateTime4.Add(workingHourStart);
 						a(new DateRange(dateTime5, dateTime5.AddMinutes(yy)));
 						EnsureVisible(dateTime5);
 					}
-					else if (zj == ScheduleView.WeekView)
+					else if (view == ScheduleView.WeekView)
 					{
-						dateTime5 = ze;
+						dateTime5 = currentDate;
 						dateTime5 = dateTime5.Date;
 						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
 					}
@@ -176,7 +176,7 @@ namespace Janus.Windows.Schedule
 					switch (keyData)
 					{
 					case Keys.Shift | Keys.Left:
-						if (zj == ScheduleView.WeekView)
+						if (view == ScheduleView.WeekView)
 						{
 							JNSAA jnsaa = c(abn.Date);
 							if (jnsaa == null)
@@ -190,11 +190,11 @@ namespace Janus.Windows.Schedule
 						else
 						{
 							timeSpan = TimeSpan.FromDays(-1.0);
-							if (zj == ScheduleView.DayView)
+							if (view == ScheduleView.DayView)
 							{
 								// In day view, stepping onto a day that is not in zf pages the
 								// view instead of extending the range.
-								if (!zf.Contains(abn.AddDays(-1.0).Date))
+								if (!dates.Contains(abn.AddDays(-1.0).Date))
 								{
 									abm = false;
 									MovePrevious();
@@ -205,7 +205,7 @@ namespace Janus.Windows.Schedule
 						flag = true;
 						break;
 					case Keys.Shift | Keys.Right:
-						if (zj == ScheduleView.WeekView)
+						if (view == ScheduleView.WeekView)
 						{
 							JNSAA jnsaa2 = c(abn.Date);
 							if (jnsaa2 == null)
@@ -219,7 +219,7 @@ namespace Janus.Windows.Schedule
 						else
 						{
 							timeSpan = TimeSpan.FromDays(1.0);
-							if (zj == ScheduleView.DayView && !zf.Contains(abn.AddDays(1.0).Date))
+							if (view == ScheduleView.DayView && !dates.Contains(abn.AddDays(1.0).Date))
 							{
 								abm = false;
 								MoveNext();
@@ -229,7 +229,7 @@ namespace Janus.Windows.Schedule
 						flag = true;
 						break;
 					case Keys.Shift | Keys.Up:
-						if (zj == ScheduleView.DayView)
+						if (view == ScheduleView.DayView)
 						{
 							timeSpan = TimeSpan.FromMinutes(-yy);
 							dateTime = abu.Start;
@@ -255,7 +255,7 @@ namespace Janus.Windows.Schedule
 						flag = true;
 						break;
 					case Keys.Shift | Keys.Down:
-						if (zj == ScheduleView.DayView)
+						if (view == ScheduleView.DayView)
 						{
 							timeSpan = TimeSpan.FromMinutes(yy);
 							dateTime = abu.End;
@@ -288,11 +288,11 @@ namespace Janus.Windows.Schedule
 							// zf, the anchor is reset to abn.Date.
 							if (abn < aca)
 							{
-								if (!zf.Contains(aca.Date))
+								if (!dates.Contains(aca.Date))
 								{
 									aca = abn.Date;
 								}
-								if (zj == ScheduleView.DayView)
+								if (view == ScheduleView.DayView)
 								{
 									a(new DateRange(abn, aca.AddMinutes(yy)));
 								}
@@ -305,11 +305,11 @@ namespace Janus.Windows.Schedule
 							{
 								// If the anchor's day has left zf, the anchor is placed on the day
 								// after abn.
-								if (!zf.Contains(aca.Date))
+								if (!dates.Contains(aca.Date))
 								{
 									aca = abn.Date.AddDays(1.0);
 								}
-								if (zj == ScheduleView.DayView)
+								if (view == ScheduleView.DayView)
 								{
 									// If abn has only reached the current End, it steps once more
 									// so that the range actually grows by one slot.
@@ -324,7 +324,7 @@ namespace Janus.Windows.Schedule
 									a(new DateRange(abu.Start, abn.AddDays(1.0)));
 								}
 							}
-							else if (abn == aca && zj == ScheduleView.DayView)
+							else if (abn == aca && view == ScheduleView.DayView)
 							{
 								if (timeSpan < TimeSpan.Zero && keyData == (Keys.Shift | Keys.Up))
 								{
@@ -358,7 +358,7 @@ namespace Janus.Windows.Schedule
 		private bool a(TimeSpan offset)
 		{
 			DateTime dateTime = abn.Add(offset);
-			if (dateTime < aev || dateTime.Date > aeu)
+			if (dateTime < minDate || dateTime.Date > maxDate)
 			{
 				return false;
 			}
@@ -374,7 +374,7 @@ namespace Janus.Windows.Schedule
 					return item;
 				}
 			}
-			if (zj == ScheduleView.DayView)
+			if (view == ScheduleView.DayView)
 			{
 				foreach (JNSS item2 in aep)
 				{
@@ -401,7 +401,7 @@ namespace Janus.Windows.Schedule
 			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 			foreach (JNSAA item in acj)
 			{
-				if (zj == ScheduleView.DayView)
+				if (view == ScheduleView.DayView)
 				{
 					empty = item.rz;
 					empty.Width += empty.Left;
@@ -430,7 +430,7 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (JNSAA item in acj)
 				{
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						empty = item.rz;
 						empty.Width += empty.Left;
@@ -487,11 +487,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return abq;
+				return allowDelete;
 			}
 			set
 			{
-				abq = value;
+				allowDelete = value;
 			}
 		}
 
@@ -537,7 +537,7 @@ namespace Janus.Windows.Schedule
 					text = item.a().Text;
 				}
 				a(new JNSAC(this, item.a(), xy));
-				if (zj == ScheduleView.DayView && aep.Contains(item))
+				if (view == ScheduleView.DayView && aep.Contains(item))
 				{
 					acf.Controls.Add(abs);
 				}
@@ -666,11 +666,11 @@ namespace Janus.Windows.Schedule
 				{
 					if (!ace)
 					{
-						aez.a();
+						selectedAppointments.a();
 					}
 					else if (ag() && CurrentOwner != null && !CurrentOwner.a(appointment.Owner))
 					{
-						aez.a();
+						selectedAppointments.a();
 					}
 					abt = appointment;
 					appointment.Selected = !appointment.Selected;
@@ -679,17 +679,17 @@ namespace Janus.Windows.Schedule
 				{
 					if (abt == null || !ace)
 					{
-						aez.a();
+						selectedAppointments.a();
 						abt = appointment;
 						m(appointment);
 					}
 					else
 					{
-						ArrayList arrayList = (ag() ? zb.a(abt, appointment, CurrentOwner.Value) : zb.a(abt, appointment));
+						ArrayList arrayList = (ag() ? appointments.a(abt, appointment, CurrentOwner.Value) : appointments.a(abt, appointment));
 						// abt is kept across aez.a() so that the Shift anchor survives the
 						// clearing of the selection.
 						ScheduleAppointment scheduleAppointment = abt;
-						aez.a();
+						selectedAppointments.a();
 						abt = scheduleAppointment;
 						if (arrayList.Count > 0)
 						{
@@ -700,11 +700,11 @@ namespace Janus.Windows.Schedule
 						}
 					}
 				}
-				else if (!aez.Contains(appointment))
+				else if (!selectedAppointments.Contains(appointment))
 				{
-					if (aez != null)
+					if (selectedAppointments != null)
 					{
-						aez.a();
+						selectedAppointments.a();
 					}
 					abt = appointment;
 					m(appointment);
@@ -774,7 +774,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (zj == ScheduleView.DayView)
+				if (view == ScheduleView.DayView)
 				{
 					if (aci != null)
 					{
@@ -843,7 +843,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (zj == ScheduleView.DayView)
+				if (view == ScheduleView.DayView)
 				{
 					return GetTimeAt(new System.Drawing.Point(ach, ClientRectangle.Bottom - 5));
 				}
@@ -965,7 +965,7 @@ namespace Janus.Windows.Schedule
 					return;
 				}
 			}
-			if (zj == ScheduleView.DayView)
+			if (view == ScheduleView.DayView)
 			{
 				foreach (JNSS item2 in aep)
 				{
@@ -1035,7 +1035,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			if (zj == ScheduleView.DayView)
+			if (view == ScheduleView.DayView)
 			{
 				foreach (JNSS item2 in aep)
 				{
@@ -1076,7 +1076,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			if (zj == ScheduleView.DayView)
+			if (view == ScheduleView.DayView)
 			{
 				foreach (JNSS item2 in aep)
 				{
@@ -1096,7 +1096,7 @@ namespace Janus.Windows.Schedule
 				return;
 			}
 			System.Drawing.Point point = new System.Drawing.Point(e.X, e.Y);
-			if (e.Button == MouseButtons.Left && acb != System.Drawing.Point.Empty && acu && aez.Count == 0)
+			if (e.Button == MouseButtons.Left && acb != System.Drawing.Point.Empty && acu && selectedAppointments.Count == 0)
 			{
 				System.Drawing.Point position = Cursor.Position;
 				if (d(position.X, position.Y))
@@ -1122,7 +1122,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (acv && acj.Count > 1 && zj == ScheduleView.DayView && aez.Count == 0)
+				if (acv && acj.Count > 1 && view == ScheduleView.DayView && selectedAppointments.Count == 0)
 				{
 					System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 					if (GetAppointmentAt(e.X, e.Y) == null)
@@ -1153,7 +1153,7 @@ namespace Janus.Windows.Schedule
 					if (!agf && agd)
 					{
 						DateTime dateTime = DateTime.MinValue;
-						if (zj == ScheduleView.DayView)
+						if (view == ScheduleView.DayView)
 						{
 							this.e(point);
 							if (acf == null || !acf.Bounds.Contains(e.X, e.Y))
@@ -1194,7 +1194,7 @@ namespace Janus.Windows.Schedule
 								if (dateTime != abu.Start)
 								{
 									A();
-									DateTime rangeEnd = ((zj != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(yy));
+									DateTime rangeEnd = ((view != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(yy));
 									a(dateTime, rangeEnd);
 									A();
 								}
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.Schedule
 							{
 								A();
 								DateTime rangeStart = aca;
-								DateTime rangeEnd = ((zj != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(yy));
+								DateTime rangeEnd = ((view != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(yy));
 								a(rangeStart, rangeEnd);
 								A();
 							}
@@ -1243,7 +1243,7 @@ namespace Janus.Windows.Schedule
 			base.a(delta);
 			if (!agv)
 			{
-				if (zj == ScheduleView.DayView)
+				if (view == ScheduleView.DayView)
 				{
 					return;
 				}
@@ -1334,7 +1334,7 @@ namespace Janus.Windows.Schedule
 		{
 			// If no item exists after EnsureVisible, the current view's layout is rebuilt and the
 			// lookup is repeated.
-			if (act && zb.Contains(appointment))
+			if (act && appointments.Contains(appointment))
 			{
 				z();
 				abt = appointment;
@@ -1343,15 +1343,15 @@ namespace Janus.Windows.Schedule
 				JNSS jNSS = a(appointment);
 				if (jNSS == null)
 				{
-					if (zj == ScheduleView.DayView)
+					if (view == ScheduleView.DayView)
 					{
 						o();
 					}
-					else if (zj == ScheduleView.WeekView)
+					else if (view == ScheduleView.WeekView)
 					{
 						q();
 					}
-					else if (zj == ScheduleView.MonthView)
+					else if (view == ScheduleView.MonthView)
 					{
 						s();
 					}

@@ -97,12 +97,12 @@ namespace Janus.Windows.Schedule
 
                         if (!IsEvalAfterFilter)
                         {
-                            if (zb.Contains(appointment))
+                            if (appointments.Contains(appointment))
                             {
                                 // ajs is raised only while zb.a runs, and ajb is assigned again
                                 // afterwards.
                                 appointment.ajs = true;
-                                zb.a(appointment);
+                                appointments.a(appointment);
 
                                 appointment.ajb = this;
                                 appointment.ajs = false;
@@ -110,9 +110,9 @@ namespace Janus.Windows.Schedule
                         }
                         else
                         {
-                            if (!zb.Contains(appointment))
+                            if (!appointments.Contains(appointment))
                             {
-                                zb.d(appointment);
+                                appointments.d(appointment);
                                 appointment.ajb = null;
                             }
                         }
@@ -257,10 +257,10 @@ namespace Janus.Windows.Schedule
 
                     if (!FilterConditionApplied.a(updateAppointment))
                     {
-                        if (zb.Contains(updateAppointment))
+                        if (appointments.Contains(updateAppointment))
                         {
                             updateAppointment.ajs = true;
-                            zb.a(updateAppointment);
+                            appointments.a(updateAppointment);
 
                             updateAppointment.ajb = this;
                             updateAppointment.ajs = false;
@@ -268,9 +268,9 @@ namespace Janus.Windows.Schedule
                     }
                     else
                     {
-                        if (!zb.Contains(updateAppointment))
+                        if (!appointments.Contains(updateAppointment))
                         {
-                            zb.d(updateAppointment);
+                            appointments.d(updateAppointment);
                             updateAppointment.ajb = null;
                         }
                     }
@@ -296,7 +296,7 @@ namespace Janus.Windows.Schedule
                 zn = true;
 
                 // The appointment is removed from both zb and zc.
-                zb.a(deleteAppointment);
+                appointments.a(deleteAppointment);
                 zc.a(deleteAppointment);
                 afw = true;
 
@@ -347,7 +347,7 @@ namespace Janus.Windows.Schedule
                     // from acy. A reset of the same list arrives through _ListChanged as Reset.
                     if (J().List != acy)
                     {
-                        zb.a();
+                        appointments.a();
                         zc.a();
                         aat = true;
                         X();
@@ -358,7 +358,7 @@ namespace Janus.Windows.Schedule
                 else
                 {
                     // Clear both collections
-                    zb.a();
+                    appointments.a();
                     zc.a();
 
                     // aat is raised only for the duration of X().
@@ -441,14 +441,14 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return acz;
+                return dataSource;
             }
             set
             {
                 c(value == null);
 
                 if (value == null)
-                    acz = null;
+                    dataSource = null;
                 SetDataConnection(value, ada, false);
                 OnDataSourceChanged(EventArgs.Empty);
                 // DataMember is reset to an empty string only after the connection is updated, so
@@ -482,7 +482,7 @@ namespace Janus.Windows.Schedule
             }
             set
             {
-                SetDataConnection(acz, new BindingMemberInfo(value), false);
+                SetDataConnection(dataSource, new BindingMemberInfo(value), false);
             }
         }
 
@@ -496,7 +496,7 @@ namespace Janus.Windows.Schedule
             {
                 // we're currently suspended, so just update the fields and exit.
                 ada = newBindingMemberInfo;
-                acz = newDataSource;
+                dataSource = newDataSource;
 
                 return;
             }
@@ -510,22 +510,22 @@ namespace Janus.Windows.Schedule
             // one is used.
             if (!N())
             {
-                bool dataSourceChanged = acz != newDataSource;
+                bool dataSourceChanged = dataSource != newDataSource;
                 bool dataMemberChanged = !ada.Equals(newBindingMemberInfo);
 
                     // update the dataSource and bindingMemberInfo 
                 if (force || dataSourceChanged || dataMemberChanged)
                 {
                     // unwire the current data source, if any.
-                    if (acz is IComponent)
-                        ((IComponent)acz).Disposed -= new EventHandler(DataSource_Disposed);
+                    if (dataSource is IComponent)
+                        ((IComponent)dataSource).Disposed -= new EventHandler(DataSource_Disposed);
 
-                    acz = newDataSource;
+                    dataSource = newDataSource;
                     ada = newBindingMemberInfo;
 
                         // setup the new dataSourceManager
-                    if (acz is IComponent)
-                        ((IComponent)acz).Disposed += new EventHandler(DataSource_Disposed);
+                    if (dataSource is IComponent)
+                        ((IComponent)dataSource).Disposed += new EventHandler(DataSource_Disposed);
 
                     CurrencyManager newCurrencyManager = null;
                     // Convert.DBNull is treated like null: no currency manager is created, and a
@@ -535,12 +535,12 @@ namespace Janus.Windows.Schedule
                     if (newDataSource != null && BindingContext != null && newDataSource != Convert.DBNull)
                         newCurrencyManager = (CurrencyManager)BindingContext[newDataSource, newBindingMemberInfo.BindingMember];
 
-                    if (!ReferenceEquals(adb, newCurrencyManager))
-                        adb = newCurrencyManager;
+                    if (!ReferenceEquals(currencyManager, newCurrencyManager))
+                        currencyManager = newCurrencyManager;
 
                     // wire a new one, if any...
                     if (dataSourceChanged || dataMemberChanged || force)
-                        a(adb);
+                        a(currencyManager);
                 }
             }
             else
@@ -580,10 +580,10 @@ namespace Janus.Windows.Schedule
         // Determines if the given dataSource implements the specified field
         private bool DoesFieldExistOnListOfLists(BindingMemberInfo fieldInfo)
         {
-            if (adb == null)
+            if (currencyManager == null)
                 return false;
 
-            PropertyDescriptorCollection pdc = adb.GetItemProperties();
+            PropertyDescriptorCollection pdc = currencyManager.GetItemProperties();
             int pdcCount = pdc.Count;
             bool fieldExistsOnListOfLists = false;
 
@@ -603,10 +603,10 @@ namespace Janus.Windows.Schedule
         // Determines if the given dataSource implements the specified field
         private bool DoesFieldExistOnListOfItems(BindingMemberInfo fieldInfo)
         {
-            if (adb == null)
+            if (currencyManager == null)
                 return false;
 
-            PropertyDescriptorCollection pdc = adb.GetItemProperties();
+            PropertyDescriptorCollection pdc = currencyManager.GetItemProperties();
             int pdcCount = pdc.Count;
             bool fieldExistsOnListOfItems = false;
 
@@ -631,7 +631,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adb;
+                return currencyManager;
             }
         }
 
@@ -644,7 +644,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adc;
+                return fields;
             }
         }
 
@@ -691,7 +691,7 @@ namespace Janus.Windows.Schedule
             if (yf != 0f) data.AddValue("FlatBorderAlpha", yf);
             if (afl != Appearance.Light3D) data.AddValue("Appearance", afl);
             if (!agm) data.AddValue("AutoNavigate", agm);
-            if (!aam) data.AddValue("ColorDate", aam);
+            if (!showAllDayArea) data.AddValue("ColorDate", showAllDayArea);
             if (this.ThemedAreas != ThemedArea.All) data.AddValue("ThemedAreas", this.ThemedAreas);
             if (this.View != default(ScheduleView)) data.AddValue("View", this.View);
             if (ShouldSerializeWatermarkImage()) data.AddValue("WatermarkImage", aaa);

@@ -109,12 +109,12 @@ namespace Janus.Windows.Schedule
 			set
 			{
 				this.abt = value;
-				this.aez.Clear();
+				this.selectedAppointments.Clear();
 				this.UpdateSelectedAppointments();
 
                 // abt is stored even when the value is not in zb. In that case only the previous
                 // selection is cleared, and no scrolling, redraw or edit takes place.
-                if (zb.Contains(value))
+                if (appointments.Contains(value))
                 {
                     abt.Selected = true;
                     this.EnsureVisible(abt);
@@ -516,13 +516,13 @@ namespace Janus.Windows.Schedule
             {
                 // The field index selects an entry of adc, and that entry's DataMember names the
                 // property to write.
-                this.SetDataRowValue(rk.DataRow, adc[field].DataMember , val);
+                this.SetDataRowValue(rk.DataRow, fields[field].DataMember , val);
             }
             else
             {
                 if (rk.AppendAppIndex >= 0)
                 {
-                    this.SetDataRowValue(adk.List[rk.AppendAppIndex], adc[field].DataMember , val);
+                    this.SetDataRowValue(adk.List[rk.AppendAppIndex], fields[field].DataMember , val);
                 }
             }
         }
@@ -600,7 +600,7 @@ namespace Janus.Windows.Schedule
 
             if (row != null)
             {
-                this.SetDataRowValue(row, adc[field].DataMember, val);
+                this.SetDataRowValue(row, fields[field].DataMember, val);
             }
         }
 
@@ -643,7 +643,7 @@ namespace Janus.Windows.Schedule
             try
             {
                 // An index outside adc is caught here and gives null rather than an exception.
-                return this.GetAppointmentValue(rk, adc[field].DataMember );
+                return this.GetAppointmentValue(rk, fields[field].DataMember );
             }
             catch
             {
@@ -1086,7 +1086,7 @@ namespace Janus.Windows.Schedule
 
 			// One column is added per entry of adc. A DataMember that repeats another column name,
 			// including a fixed name, makes Columns.Add throw DuplicateNameException.
-			foreach (ScheduleField col in adc)
+			foreach (ScheduleField col in fields)
 			{
 				aea.Columns.Add(new DataColumn(col.DataMember, col.Type));
 			}
@@ -1124,7 +1124,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.aei;
+				return this.formatConditions;
 			}
 		}
 
@@ -1208,7 +1208,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.aej;
+				return this.filterCondition;
 			}
 			set
 			{
@@ -1223,21 +1223,21 @@ namespace Janus.Windows.Schedule
 					}
 				}
 
-				if (this.aej != value)
+				if (this.filterCondition != value)
 				{
 					// Any IFilterCondition that is not a ScheduleFilterCondition is cast to
 					// ScheduleStoredFilter, so other implementations throw InvalidCastException
 					// here or below.
-					if (this.aej != null)
+					if (this.filterCondition != null)
 					{
                         // Mark this as not belonging to the Schedule.
-						if (this.aej is ScheduleFilterCondition)
+						if (this.filterCondition is ScheduleFilterCondition)
 						{
-							((ScheduleFilterCondition)this.aej).OwnerSchedule = null;
+							((ScheduleFilterCondition)this.filterCondition).OwnerSchedule = null;
 						}
 						else
 						{
-							((ScheduleStoredFilter)this.aej).SetAsApplied(false);
+							((ScheduleStoredFilter)this.filterCondition).SetAsApplied(false);
 						}
 					}
 
@@ -1250,18 +1250,18 @@ namespace Janus.Windows.Schedule
 					// raised.
 					if (!cancelEvent.Cancel)
 					{
-						this.aej = value;
+						this.filterCondition = value;
 
                         // Mark the new FilterCondition as belonging to this object.
-                        if (this.aej != null)
+                        if (this.filterCondition != null)
                         {
-                            if (this.aej is ScheduleFilterCondition)
+                            if (this.filterCondition is ScheduleFilterCondition)
                             {
-                                ((ScheduleFilterCondition) this.aej).OwnerSchedule =  this;
+                                ((ScheduleFilterCondition) this.filterCondition).OwnerSchedule =  this;
                             }
                             else
                             {
-                                ((ScheduleStoredFilter) this.aej).SetAsApplied(true);
+                                ((ScheduleStoredFilter) this.filterCondition).SetAsApplied(true);
                             }
                         }
 
@@ -1312,9 +1312,9 @@ namespace Janus.Windows.Schedule
             {
                 // For a ScheduleStoredFilter this returns the condition the stored filter exposes,
                 // not the stored filter itself.
-                if (this.aej != null)
+                if (this.filterCondition != null)
                 {
-                    return this.aej.FilterCondition;
+                    return this.filterCondition.FilterCondition;
                 }
                 return null;
             }

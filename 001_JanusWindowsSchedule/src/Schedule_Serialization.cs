@@ -46,7 +46,7 @@ namespace Janus.Windows.Schedule
 			this.yf = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
 			this.afl = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
 			this.agm = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawWorkingHours", typeof(bool), true);
-			this.aam = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawCaptionHeader", typeof(bool), true);
+			this.showAllDayArea = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawCaptionHeader", typeof(bool), true);
 			this.ThemedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, "ThemedAreas", typeof(ThemedArea), ThemedArea.All);
 			this.View = (ScheduleView)JanusLayoutReader.GetPropertyValue(reader, "View", typeof(ScheduleView), ScheduleView.DayView);
 			// Font is assigned only when one was saved, so the current font is kept otherwise.
@@ -109,20 +109,20 @@ namespace Janus.Windows.Schedule
 				PropertyValue myFieldsValue = reader["Fields"];
 				// The collection is replaced even when the key is absent. Restoring a layout
 				// without "Fields" therefore leaves the control with no fields.
-				this.adc = new ScheduleFieldCollection(this);
+				this.fields = new ScheduleFieldCollection(this);
 				if (myFieldsValue != null)
 				{
-					myFieldsValue.DeserializeObject(this.adc);
+					myFieldsValue.DeserializeObject(this.fields);
 
 				}
 			}
 			if (donLoadOwners)
 			{
 				PropertyValue myOwnersvalue = reader["Owners"];
-				this.za = new ScheduleAppointmentOwnerCollection(this);
+				this.owners = new ScheduleAppointmentOwnerCollection(this);
 				if (myOwnersvalue != null)
 				{
-					myOwnersvalue.DeserializeObject(this.za);
+					myOwnersvalue.DeserializeObject(this.owners);
 				}				
 				// List view items are rebuilt from the new owner collection, because it has just
 				// replaced the previous one.
@@ -146,11 +146,11 @@ namespace Janus.Windows.Schedule
 				PropertyValue propertyValue = reader["FilterCondition"];
 				if (propertyValue != null)
 				{
-					this.aej = new ScheduleFilterCondition();
+					this.filterCondition = new ScheduleFilterCondition();
 					// The link back to this control is set before deserializing, while the
 					// condition is being filled.
-					this.aej.FilterCondition.all = this;
-					propertyValue.DeserializeObject((ScheduleFilterCondition)this.aej);
+					this.filterCondition.FilterCondition.all = this;
+					propertyValue.DeserializeObject((ScheduleFilterCondition)this.filterCondition);
 					FilterConditionChanged();
 				}
 				else
@@ -162,7 +162,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (filter.IsSelected())
 						{
-							this.aej = filter;
+							this.filterCondition = filter;
 							break;
 						}
 					}
@@ -173,10 +173,10 @@ namespace Janus.Windows.Schedule
 			if (donLoadFormatConditions)
 			{
 				applyToEverything = reader["FormatConditions"];
-				this.aei = new ScheduleFormatConditionCollection(this);
+				this.formatConditions = new ScheduleFormatConditionCollection(this);
 				if (applyToEverything != null)
 				{
-					applyToEverything.DeserializeObject(this.aei);
+					applyToEverything.DeserializeObject(this.formatConditions);
 				}
 			}
 
@@ -202,25 +202,25 @@ namespace Janus.Windows.Schedule
 				applyToEverything = reader["Dates"];
 				if(applyToEverything!=null)
 				{
-					this.zf = new DateCollection(this);
-					reader.DeserializeObject("Dates", this.zf);
+					this.dates = new DateCollection(this);
+					reader.DeserializeObject("Dates", this.dates);
 				}
 			}
             // Working hours are restored in every mode. The range collection must exist before the
             // schema below, which is built over it.
             PropertyValue workingHoursValue = reader["WorkingHours"];
-            this.zg = new ScheduleHourRangeCollection(this);
+            this.hourRanges = new ScheduleHourRangeCollection(this);
             if (workingHoursValue != null)
             {
-                workingHoursValue.DeserializeObject(this.zg);
+                workingHoursValue.DeserializeObject(this.hourRanges);
             }
             
-			this.zh = new WorkingHoursSchema(this, this.zg);
+			this.workingHoursSchema = new WorkingHoursSchema(this, this.hourRanges);
 			
 			applyToEverything = reader["WorkingHoursSchema"];
 			if (applyToEverything != null)
 			{
-				applyToEverything.DeserializeObject(this.zh);
+				applyToEverything.DeserializeObject(this.workingHoursSchema);
 			}
 			
 			ade = false;
@@ -228,25 +228,25 @@ namespace Janus.Windows.Schedule
 
 		void WriteFields(JanusLayoutWriter writer)
 		{
-			if (this.adc.Count > 0)
+			if (this.fields.Count > 0)
 			{
-				writer.AddValue("Fields", this.adc);
+				writer.AddValue("Fields", this.fields);
 			}
 		}
 
 		void WriteOwners(JanusLayoutWriter writer)
 		{
-			if (this.za.Count > 0)
+			if (this.owners.Count > 0)
 			{
-				writer.AddValue("Owners", this.za);
+				writer.AddValue("Owners", this.owners);
 			}
 		}
 		
 		void WriteDates(JanusLayoutWriter writer)
 		{
-			if (this.zf.Count > 0)
+			if (this.dates.Count > 0)
 			{
-				writer.AddValue("Dates", this.zf);
+				writer.AddValue("Dates", this.dates);
 			}
 		}
 
@@ -262,17 +262,17 @@ namespace Janus.Windows.Schedule
 		{
 			// Only an explicit ScheduleFilterCondition is written. A selected stored filter held
 			// in aej is restored through its selection state instead.
-			if (this.aej != null && this.aej is ScheduleFilterCondition)
+			if (this.filterCondition != null && this.filterCondition is ScheduleFilterCondition)
 			{
-				writer.AddValue("FilterCondition", this.aej);
+				writer.AddValue("FilterCondition", this.filterCondition);
 			}
 		}
 
 		void WriteFormatConditions(JanusLayoutWriter writer)
 		{
-			if (this.aei.Count > 0)
+			if (this.formatConditions.Count > 0)
 			{
-				writer.AddValue("FormatConditions", this.aei);
+				writer.AddValue("FormatConditions", this.formatConditions);
 			}
 		}
 
@@ -308,7 +308,7 @@ namespace Janus.Windows.Schedule
 			
 			// Dates are written only in DayView and only for two or more dates. A single date is
 			// not saved, and the reader then keeps the current dates.
-			if ((mode & PersistenceMode.Dates) != 0 && this.View == ScheduleView.DayView && this.zf.Count > 1)
+			if ((mode & PersistenceMode.Dates) != 0 && this.View == ScheduleView.DayView && this.dates.Count > 1)
 			{
 				this.WriteDates(writer);
 			}
@@ -345,9 +345,9 @@ namespace Janus.Windows.Schedule
 				writer.AddValue("ShowMultiOwnerList", this.agu); 
 			}
 			
-			if (this.zh.ShouldSerialize())
+			if (this.workingHoursSchema.ShouldSerialize())
 			{
-				writer.AddValue("WorkingHoursSchema", this.zh); 
+				writer.AddValue("WorkingHoursSchema", this.workingHoursSchema); 
 			}
 		}
 
