@@ -163,9 +163,11 @@ namespace SqlServerStub
         }
 
         // ------------------------------------------------------------ requests
+        int tranAtStart;
+
         public void RunBatch(string sql)
         {
-            var f = new Frame();
+            var f = new Frame(); tranAtStart = tranCount;
             try
             {
                 if (sql.IndexOf("databases", StringComparison.OrdinalIgnoreCase) >= 0) RefreshDatabases();
@@ -187,6 +189,8 @@ namespace SqlServerStub
             }
             error = se.Number; errorMessage = se.Message;
             fmtOnly = browse = false; // the client's SET FMTONLY OFF after the failing statement would not run
+            // the error ends the request, so a transaction it began (whose ROLLBACK would not run) ends too
+            if (tranAtStart == 0 && tranCount > 0) { tranCount = 0; try { NonQuery("ROLLBACK", null); } catch (SqliteException) { } }
             o.Message(true, se.Number, se.State, se.Class, se.Message, f.Proc, 1);
             o.Done(f.InProc ? (byte)0xFF : (byte)0xFD, 2, 0, 0);
         }
@@ -211,7 +215,7 @@ namespace SqlServerStub
 
         public void RunRpc(string name, List<RpcArg> args)
         {
-            var f = new Frame { InProc = true, Proc = name };
+            var f = new Frame { InProc = true, Proc = name }; tranAtStart = tranCount;
             try
             {
                 if (name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))

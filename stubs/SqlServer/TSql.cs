@@ -385,7 +385,7 @@ namespace SqlServerStub
                 var s = new Stmt { Kind = "set", Name = Cur.S.ToLowerInvariant() }; p++;
                 string op = Cur.S; if (!(Cur.K == K.Op && (op == "=" || op == "+=" || op == "-=" || op == "*=" || op == "/="))) throw Err();
                 p++; string ty; string e = Expr(out ty);
-                if (op != "=") { Use(s.Name); e = Arith(Q2(s.Name), VarType(s.Name), op.Substring(0, 1), e, ty, out ty); }
+                if (op != "=") { Use(s.Name); e = Arith(s.Name, VarType(s.Name), op.Substring(0, 1), e, ty, out ty); }
                 s.Sql = e; s.Vars = vars; return s;
             }
             var o = new Stmt { Kind = "option", Name = Ident().ToUpperInvariant() };
@@ -396,8 +396,6 @@ namespace SqlServerStub
             else if (Cur.K == K.Num || Cur.K == K.Str) p++;
             return o;
         }
-
-        static string Q2(string v) { return v; }
 
         string VarType(string name) { string ty; return VarTypes.TryGetValue(name, out ty) ? ty : null; }
 
@@ -630,9 +628,7 @@ namespace SqlServerStub
                         int d = 0; while (Cur.K != K.End) { if (IsOp("(")) d++; else if (IsOp(")")) d--; else if (d == 0 && (IsOp(",") || (Cur.U != null && StatementStart.Contains(Cur.U)))) break; p++; }
                         continue;
                     }
-                    List<string> cn;
-                    // reuse the column parser on a one-column body
-                    int st = p; var body = ColumnDef(tb);
+                    var body = ColumnDef(tb);
                     s.Body.Add(new Stmt { Kind = "sql", Sql = "ALTER TABLE " + Q(tb) + " ADD COLUMN " + body });
                 } while (AcceptOp(","));
                 return s;
@@ -647,7 +643,7 @@ namespace SqlServerStub
             if (Accept("ALTER"))
             {
                 Expect("COLUMN"); string col = Ident(); string type = TypeName();
-                bool notNull = false; if (Accept("NOT")) { Expect("NULL"); notNull = true; } else Accept("NULL");
+                if (Accept("NOT")) Expect("NULL"); else Accept("NULL");
                 return new Stmt { Kind = "altercolumn", Name = tb, Name2 = col, Text = type };
             }
             SkipToStatement();
@@ -658,7 +654,7 @@ namespace SqlServerStub
         {
             // parse "name type options" by building a one-column table body and taking its inside
             var fake = new List<Tok> { new Tok { K = K.Op, S = "(" } };
-            int d = 0; int st = p;
+            int d = 0;
             while (Cur.K != K.End) { if (IsOp("(")) d++; else if (IsOp(")")) d--; else if (d == 0 && (IsOp(",") || IsOp(";") || (Cur.U != null && StatementStart.Contains(Cur.U)))) break; fake.Add(Cur); p++; }
             fake.Add(new Tok { K = K.Op, S = ")" }); fake.Add(new Tok { K = K.End, S = "" });
             var sub = new Parser(fake, db, text);
