@@ -386,8 +386,8 @@ namespace Janus.Windows.Schedule
 			// The drag effect is only set while the schedule reports a drag in progress and the
 			// drag is a move. Holding Control turns the move into a copy when the schedule permits
 			// copies.
-			if(this.schedule.abd){
-				if(this.schedule.abo == DragType.Move){
+			if(this.schedule.dragStarted){
+				if(this.schedule.dragType == DragType.Move){
 					if(this.schedule.abc && Control.ModifierKeys == Keys.Control){						
 						//Copy
 						e.Effect = DragDropEffects.Copy;
@@ -1715,10 +1715,10 @@ namespace Janus.Windows.Schedule
 				if(this.IsOutsideDragArea(cursorPosition.X, cursorPosition.Y)){
 					this.DisposeToolTip();
 					ClearLastClicked();
-					this.schedule.abp = this.appointment;
-					this.schedule.abd = true;
+					this.schedule.draggedAppointment = this.appointment;
+					this.schedule.dragStarted = true;
 					this.schedule.a(this.appointment, this.date.Add(this.dayStart), this.mouseDownPosition);
-					this.schedule.abd = false;
+					this.schedule.dragStarted = false;
 					this.mouseDownPosition = Point.Empty;
 				}
 				return;
@@ -1798,7 +1798,7 @@ namespace Janus.Windows.Schedule
 				}
 			}
 			// Publishes the chosen drag type so that the schedule and OnDragOver can read it.
-			this.schedule.abo = this.dragType;
+			this.schedule.dragType = this.dragType;
 		}
 		
 		public void OnMouseDown(MouseEventArgs mouseArgs){

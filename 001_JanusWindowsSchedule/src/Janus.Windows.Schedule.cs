@@ -178,12 +178,12 @@ namespace Janus.Windows.Schedule
 			// Event subscription happens only when zc does not already contain the appointment. It
 			// runs before the early return, so an appointment is subscribed even when
 			// AddingAppointment is not raised.
-			if(!this.zc.Contains(appointment))
+			if(!this.allAppointments.Contains(appointment))
 			this.SubscribeAppointmentEvents(appointment);
             
 			// When abd is true or abi is false, the add is accepted without raising
 			// AddingAppointment, and agl is left untouched for the next raised add.
-			if(this.abd || !this.abi)
+			if(this.dragStarted || !this.abi)
 			return true;
 			
 			// The arguments capture agl before it is reset, so handlers see the action for this
@@ -582,7 +582,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool CanRemoveAppointment(ScheduleAppointment appointment)
 		{
-			if(this.abd || !this.abi)
+			if(this.dragStarted || !this.abi)
                 return true;
 
 			if(!appointment.isRecurrent)
@@ -972,7 +972,7 @@ namespace Janus.Windows.Schedule
 			// Data bindings are reapplied from acz and ada before the base call raises
 			// BindingContextChanged, so handlers of that event see bindings made against the new
 			// context.
-			this.SetDataBindings(this.dataSource, this.ada,false);
+			this.SetDataBindings(this.dataSource, this.dataMember,false);
 			base.OnBindingContextChanged (e);
 		}
 
@@ -1021,7 +1021,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal void WhenAppointmentLoaded(ScheduleAppointment sa, JanusLayoutReader reader)
         {
-            object obj = this.adk.List[sa.index];
+            object obj = this.listManager.List[sa.index];
             // BeginEdit and EndEdit bracket every write below, so an IEditableObject item receives
             // the standard members and all field values as one edit.
             if (obj is IEditableObject)
@@ -1077,10 +1077,10 @@ namespace Janus.Windows.Schedule
             // Does nothing when adk is null or while updating. Otherwise adc is cleared first, so
             // any existing fields are replaced by one field per item property, in descriptor
             // order. That order then decides the keys used by SaveAppointments.
-            if (this.adk != null && !IsUpdating())
+            if (this.listManager != null && !IsUpdating())
             {
                 this.fields.Clear();
-                PropertyDescriptorCollection pdc = this.adk.GetItemProperties();
+                PropertyDescriptorCollection pdc = this.listManager.GetItemProperties();
 
                 ScheduleField column;
                 foreach (System.ComponentModel.PropertyDescriptor pd in pdc)

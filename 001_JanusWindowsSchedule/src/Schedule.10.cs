@@ -29,15 +29,15 @@ namespace Janus.Windows.Schedule
 			this.recurrenceAppointments.Clear();
 
 			// Clean member collection.
-			zc.a();
+			allAppointments.a();
 			this.appointments.a();
-			this.abt = null;
+			this.currentAppointment = null;
 			this.selectedAppointments.a();
 			this.agp = null;
 			this.ago = DateTime.MaxValue;
 
 			// Without a currency manager there is nothing to load.
-			if (this.adk == null)
+			if (this.listManager == null)
 			{
                 // The collections were already cleared above, so the control ends up with nothing
                 // to show.
@@ -55,13 +55,13 @@ namespace Janus.Windows.Schedule
 				ArrayList exceptions = null;
 
 				// Allocate memory for exceptions only if they exist.
-				if (this.adx != null)
+				if (this.recurrenceInfoProperty != null)
 					exceptions = new ArrayList();
 
 				// Fill in data for appointments.
-				for (int i = 0; i < this.adk.Count; i++)
+				for (int i = 0; i < this.listManager.Count; i++)
 				{
-					if (this.adt != null)
+					if (this.startTimeProperty != null)
 					{
 						// Get Appointment start date & time.
 						DateTime apptStart = DateTime.MinValue;
@@ -69,7 +69,7 @@ namespace Janus.Windows.Schedule
 						// in place instead of failing the load.
 						try
 						{
-							apptStart	= (DateTime)this.adt.GetValue(this.adk.List[i]);
+							apptStart	= (DateTime)this.startTimeProperty.GetValue(this.listManager.List[i]);
 						}
 						catch{}
 
@@ -80,9 +80,9 @@ namespace Janus.Windows.Schedule
                         string subject = "", description = "";
 
 						// Get Appointment subject.
-						if (this.adv != null)
+						if (this.textProperty != null)
 						{
-							object temp = this.adv.GetValue(this.adk.List[i]);
+							object temp = this.textProperty.GetValue(this.listManager.List[i]);
 						
 							// Strings are used as they are. DBNull and null leave the subject
 							// empty, and other types are converted with ToString.
@@ -93,9 +93,9 @@ namespace Janus.Windows.Schedule
 						}
 
 						// Get Appointment description.
-						if (this.adw != null)
+						if (this.descriptionProperty != null)
 						{
-							object temp = this.adw.GetValue(this.adk.List[i]);
+							object temp = this.descriptionProperty.GetValue(this.listManager.List[i]);
 
 							if (temp != null && temp.GetType() == typeof(string))
 								description = (string)temp;
@@ -105,21 +105,21 @@ namespace Janus.Windows.Schedule
 						}
 						
 						// Get End date & time.
-						if (this.adu != null)
+						if (this.endTimeProperty != null)
 						{
-							object temp = this.adu.GetValue(this.adk.List[i]);
+							object temp = this.endTimeProperty.GetValue(this.listManager.List[i]);
 							// A non-DateTime end value, such as DBNull, falls back to the start
 							// time.
 							if (temp != null && temp.GetType() == typeof(DateTime))
-								apptEnd	= (DateTime)this.adu.GetValue(this.adk.List[i]); 
+								apptEnd	= (DateTime)this.endTimeProperty.GetValue(this.listManager.List[i]); 
 							else
 								apptEnd = apptStart;
 						}
 
 						// Get Appointment owner.
-						if (this.ads != null)
+						if (this.ownerProperty != null)
 						{
-							object temp = this.ads.GetValue(this.adk.List[i]);
+							object temp = this.ownerProperty.GetValue(this.listManager.List[i]);
 							// DBNull is mapped to null so that Owner is left unassigned below.
 							if (temp == System.DBNull.Value)
 								owner = null;
@@ -146,9 +146,9 @@ namespace Janus.Windows.Schedule
 							appointment.Description = description;
 						}
 						// Check for recurrence.
-						if (this.adx != null)
+						if (this.recurrenceInfoProperty != null)
 						{
-							object temp = this.adx.GetValue(this.adk.List[i]);
+							object temp = this.recurrenceInfoProperty.GetValue(this.listManager.List[i]);
 
 							if (temp != null && temp.GetType() == typeof(string))
 							{
@@ -176,9 +176,9 @@ namespace Janus.Windows.Schedule
 						}
 						
 						// Check for user defined appointment settings.
-						if (this.ady != null)
+						if (this.settingsProperty != null)
 						{
-							object temp = this.ady.GetValue(this.adk.List[i]);
+							object temp = this.settingsProperty.GetValue(this.listManager.List[i]);
 
 							if (temp != null && temp.GetType() == typeof(string))
 							{
@@ -198,7 +198,7 @@ namespace Janus.Windows.Schedule
 							}
 						}
 						
-						this.zc.d(appointment);
+						this.allAppointments.d(appointment);
 
 						// The row index is kept in f for this exception before it waits for the
 						// second pass.
@@ -244,7 +244,7 @@ namespace Janus.Windows.Schedule
 
                 // OnAppointmentRead is raised only after exceptions are linked, so handlers see
                 // the final recurrence state.
-                foreach (ScheduleAppointment app in this.zc)
+                foreach (ScheduleAppointment app in this.allAppointments)
                 {
 
                     AppointmentEventArgs e = new AppointmentEventArgs(app);
@@ -276,7 +276,7 @@ namespace Janus.Windows.Schedule
 		{
 			this.appointments.a();
 			
-			foreach (ScheduleAppointment app in this.zc)
+			foreach (ScheduleAppointment app in this.allAppointments)
 			{
 				if (app.aix != RecurrenceState.Exception)
 				{
@@ -554,8 +554,8 @@ namespace Janus.Windows.Schedule
                     appDrawingArea.n = false;
                     // Offsets are in minutes, computed as slot times yy. For example, locStart 4
                     // and yy 15 give 01:00.
-                    appDrawingArea.a(new TimeSpan(0, locStart * yy, 0));
-                    appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * yy, 0));
+                    appDrawingArea.a(new TimeSpan(0, locStart * minuteInterval, 0));
+                    appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0));
 
                     if (IsGroupByMode())
                         appDrawingArea.a(ar.a());
@@ -584,8 +584,8 @@ namespace Janus.Windows.Schedule
 					appDrawingArea.kf = aar;
 					appDrawingArea.c(true); 
 					appDrawingArea.f(true);
-					appDrawingArea.a(new TimeSpan(0, locStart * yy, 0));
-					appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * yy, 0));
+					appDrawingArea.a(new TimeSpan(0, locStart * minuteInterval, 0));
+					appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0));
 					appDrawingArea.LeftMarginColor = Color.Empty;
                     appDrawingArea.kz = Color.Empty;
 
@@ -774,12 +774,12 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						// No usable style, so we just use a copy of the day font.
-                        if (aae != null)
+                        if (dayViewFont != null)
                         {
-                            aae.Dispose();
-                            aae = null;
+                            dayViewFont.Dispose();
+                            dayViewFont = null;
                         }
-                        aae = (Font)DayFont.Clone();
+                        dayViewFont = (Font)DayFont.Clone();
 						return;
 					}
 
@@ -791,21 +791,21 @@ namespace Janus.Windows.Schedule
 				fs = FontStyle.Regular;
 
             // The previous cached font is disposed before it is replaced.
-            if (aae != null)
+            if (dayViewFont != null)
             {
-                aae.Dispose();
-                aae = null;
+                dayViewFont.Dispose();
+                dayViewFont = null;
             }
 
 			if (interval != Interval.SixtyMinutes)
 			{
 				// The point size is truncated before doubling, so 8.25 pt becomes 16.
 				int DayFontSize = (int)this.DayFont.SizeInPoints * 2;
-				aae = new Font(fontName, DayFontSize, fs);
+				dayViewFont = new Font(fontName, DayFontSize, fs);
 			}
 					
 			else
-				aae = new Font(fontName, DayFont.SizeInPoints, fs);
+				dayViewFont = new Font(fontName, DayFont.SizeInPoints, fs);
 		}
 
 		/// <summary>
@@ -968,10 +968,10 @@ namespace Janus.Windows.Schedule
 		{
 			// The pen is created once and cached in aew, and DisposeResources releases it. Callers
 			// must not dispose it.
-			if (aew == null)
-				aew = new Pen(GridLineColor);
+			if (gridPen == null)
+				gridPen = new Pen(GridLineColor);
 
-			return aew;
+			return gridPen;
 		}
 
 		/// <summary>
@@ -980,12 +980,12 @@ namespace Janus.Windows.Schedule
 		[Description("Specifies the color of the line borders for the ScheduleAppointment objects")]
 		public Color AppointmentOutLineColor
 		{
-			get { return aex; }
+			get { return appointmentOutLineColor; }
 			set
 			{
-				if (aex != value)
+				if (appointmentOutLineColor != value)
 				{
-					aex = value;
+					appointmentOutLineColor = value;
 					Invalidate(true);
 				}
 			}
@@ -997,7 +997,7 @@ namespace Janus.Windows.Schedule
 		/// <returns>True if AppointmentOutLineColor has changed, false if not.</returns> 
 		public bool ShouldSerializeAppointmentOutLineColor()
 		{
-			return !aex.Equals(SystemColors.WindowFrame);	
+			return !appointmentOutLineColor.Equals(SystemColors.WindowFrame);	
 		}
 		
 		/// <summary>
@@ -1014,15 +1014,15 @@ namespace Janus.Windows.Schedule
 		internal Pen GetOutLinePen(Color c)
 		{
 			// The pen is cached on first use, so only the color passed on that call takes effect.
-			if (aey == null)
+			if (outLinePen == null)
 			{
 				if (c.IsEmpty)
 					c = ControlPaint.LightLight(c);
 
-				aey = new Pen(c);
+				outLinePen = new Pen(c);
 			}
 
-			return aey;
+			return outLinePen;
 		}
 		
 		/// <summary>
@@ -1035,16 +1035,16 @@ namespace Janus.Windows.Schedule
 
 		private void DisposeResources()
 		{
-			if (aey != null)
+			if (outLinePen != null)
 			{
-				aey.Dispose();
-				aey = null; 
+				outLinePen.Dispose();
+				outLinePen = null; 
 			}
 
-			if (aew != null)
+			if (gridPen != null)
 			{
-				aew.Dispose();
-				aew = null;
+				gridPen.Dispose();
+				gridPen = null;
 			}
 
 			if (aff != null)
@@ -1087,9 +1087,9 @@ namespace Janus.Windows.Schedule
 				{
 					// The focused appointment reference is cleared too, so it does not point at a
 					// deselected item.
-					if (this.abt == app)
+					if (this.currentAppointment == app)
 					{
-						this.abt = null;
+						this.currentAppointment = null;
 					}
 					app.aiv = false;
 					selectedAppointments.Remove(app);

@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
 						// length in minutes: a value of 4 gives 15. yy must be set before
 						// AlignRangeToInterval, which rounds with it. afx changes only after the
 						// range is aligned.
-						this.yy = 60 / (int)value;
+						this.minuteInterval = 60 / (int)value;
 						this.AlignRangeToInterval();
 						this.interval = value;
 						this.an();
@@ -49,7 +49,7 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						this.interval = value;
-						this.yy = 60 / (int)this.interval;
+						this.minuteInterval = 60 / (int)this.interval;
 					}
 					this.OnIntervalChanged(EventArgs.Empty);
 				}
@@ -58,22 +58,22 @@ namespace Janus.Windows.Schedule
 
 		private void AlignRangeToInterval()
 		{
-			TimeSpan time = this.abu.Start.TimeOfDay;
+			TimeSpan time = this.selectionRange.Start.TimeOfDay;
 			// Minutes are rounded down to a multiple of yy. With yy = 15, a start of 9:07 gives
 			// 540, which is 9:00.
-			int min = time.Hours * 60 + time.Minutes / this.yy * this.yy;
-			DateTime tmpStart = this.abu.Start.Date.AddMinutes(min);
+			int min = time.Hours * 60 + time.Minutes / this.minuteInterval * this.minuteInterval;
+			DateTime tmpStart = this.selectionRange.Start.Date.AddMinutes(min);
 
-			time = this.abu.End.TimeOfDay;
-			int max = time.Hours * 60 + time.Minutes / this.yy * this.yy;
+			time = this.selectionRange.End.TimeOfDay;
+			int max = time.Hours * 60 + time.Minutes / this.minuteInterval * this.minuteInterval;
 			// A range that rounds to zero or negative length is widened to one slot. With yy = 15,
 			// 9:07–9:10 becomes 9:00–9:15.
 			if (max <= min)
-				max += this.yy;
+				max += this.minuteInterval;
 
-			this.a(tmpStart, this.abu.End.Date.AddMinutes(max));
+			this.a(tmpStart, this.selectionRange.End.Date.AddMinutes(max));
 
-			this.aca = this.abu.Start;
+			this.aca = this.selectionRange.Start;
 			this.abn = this.aca;
 		}
 
@@ -116,18 +116,18 @@ namespace Janus.Windows.Schedule
 
 			get
 			{
-				return this.afz;
+				return this.continuousScroll;
 			}
 			set
 			{
-				this.afz = value;
+				this.continuousScroll = value;
 			}
 		}
 
 		private int GetRowCount()
 		{
 			// With DayStartHour 8 and yy = 30 this is 16.
-			return (this.DayStartHour * 60) / this.yy;
+			return (this.DayStartHour * 60) / this.minuteInterval;
 		}
 		private void ScrollToPreviousDate()
 		{
@@ -247,7 +247,7 @@ namespace Janus.Windows.Schedule
 				}
 				// With ContinuousScroll set, acm is made to follow the scroll-bar position after
 				// the call.
-				if (this.acm != base.k().f() && this.afz) this.acm = base.k().f();
+				if (this.acm != base.k().f() && this.continuousScroll) this.acm = base.k().f();
 			}
 		}
 		internal override void OnAreaStyleChanged(EventArgs e)
@@ -444,7 +444,7 @@ namespace Janus.Windows.Schedule
 				DroppingAppointmentEventArgs e = new DroppingAppointmentEventArgs(sa, date, value2, value);
 				// DroppingAppointment is raised only while abd is false, and a handler may cancel
 				// the move.
-				if (!this.abd)
+				if (!this.dragStarted)
 				{
 					OnDroppingAppointment(e);
 				}
@@ -499,13 +499,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.agb;
+				return this.maxAllDayRows;
 			}
 			set
 			{
-				if (this.agb != value)
+				if (this.maxAllDayRows != value)
 				{
-					this.agb = value;
+					this.maxAllDayRows = value;
 					an();
 				}
 			}
@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
 			if (!ClientRectangle.Contains(Point))
 			{
 				base.OnDragLeave(e);
-				if (this.abd)
+				if (this.dragStarted)
 				{
 					// The dragged copies in abb are reset to their aiu originals and removed from
 					// zb. The originals go back into aez, and abp is pointed back at its original.
@@ -532,9 +532,9 @@ namespace Janus.Windows.Schedule
 						{
 							sa.a(sa.aiu.StartTime, sa.aiu.EndTime, sa.aiu.Owner);
 							this.appointments.Remove(sa);
-							if (sa == this.abp)
+							if (sa == this.draggedAppointment)
 							{
-								this.abp = sa.aiu;
+								this.draggedAppointment = sa.aiu;
 							}
 							this.selectedAppointments.Add(sa.aiu);
 						}
@@ -561,22 +561,22 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void SetAppointmentTime(DateTime time, ScheduleAppointmentOwner csa)
 		{
-			if (this.abo == DragType.ResizeRight)
+			if (this.dragType == DragType.ResizeRight)
 			{
 				// Right-resize works in whole days: dropping on 5 March sets the end to 6 March
 				// 00:00. The end is never set before the start.
 				DateTime date = time.AddDays(1);
 				// Layout is redone only when the day changes, not on every mouse move within the
 				// same day.
-				if (date != this.abp.EndTime.Date)
+				if (date != this.draggedAppointment.EndTime.Date)
 				{
-					if (date < this.abp.StartTime)
+					if (date < this.draggedAppointment.StartTime)
 					{
-						this.abp.EndTime = this.abp.StartTime;
+						this.draggedAppointment.EndTime = this.draggedAppointment.StartTime;
 					}
 					else
 					{
-						this.abp.EndTime = date;
+						this.draggedAppointment.EndTime = date;
 					}
 					if (this.view == ScheduleView.MonthView)
 					{
@@ -588,19 +588,19 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			else if (this.abo == DragType.ResizeLeft)
+			else if (this.dragType == DragType.ResizeLeft)
 			{
 				// Left-resize sets the start to the dropped day, never past the end.
 				DateTime date = time;
-				if (date != this.abp.StartTime.Date)
+				if (date != this.draggedAppointment.StartTime.Date)
 				{
-					if (date > this.abp.EndTime)
+					if (date > this.draggedAppointment.EndTime)
 					{
-						this.abp.StartTime = this.abp.EndTime;
+						this.draggedAppointment.StartTime = this.draggedAppointment.EndTime;
 					}
 					else
 					{
-						this.abp.StartTime = date;
+						this.draggedAppointment.StartTime = date;
 					}
 					if (this.view == ScheduleView.MonthView)
 					{
@@ -633,7 +633,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (currentTime.Date != this.aba.Date || this.abp.Owner != cs.Value)
+				if (currentTime.Date != this.aba.Date || this.draggedAppointment.Owner != cs.Value)
 				{
 					TimeSpan span = currentTime.Subtract(this.aba);
 					this.AddTimeSpanToAppointments(span, cs);
@@ -652,19 +652,19 @@ namespace Janus.Windows.Schedule
 				{
 					if (sda.rz.Contains(point))
 					{
-						if (this.abo == DragType.ResizeRight)
+						if (this.dragType == DragType.ResizeRight)
 						{
-							ScheduleAppointment sa = this.abp;
+							ScheduleAppointment sa = this.draggedAppointment;
 							// Resizing in the all-day area snaps to DayEndHour or DayStartHour of
 							// the hit day.
 							sa.EndTime = sda.a().AddHours(this.DayEndHour);
 						}
-						else if (this.abo == DragType.ResizeLeft)
+						else if (this.dragType == DragType.ResizeLeft)
 						{
-							ScheduleAppointment sa = this.abp;
+							ScheduleAppointment sa = this.draggedAppointment;
 							sa.StartTime = sda.a().AddHours(this.DayStartHour);
 						}
-						else if (this.abp.akd != sda.a() || this.abp.ajo.TotalHours < 24)
+						else if (this.draggedAppointment.akd != sda.a() || this.draggedAppointment.ajo.TotalHours < 24)
 						{
 							// Each dragged appointment keeps its day offset from abp, and its
 							// length in days is rounded up, so 1.5 days becomes 2. No move happens
@@ -675,7 +675,7 @@ namespace Janus.Windows.Schedule
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								DateTime start = sa.ajv.Date;
-								TimeSpan ts = start.Subtract(this.abp.ajv.Date);
+								TimeSpan ts = start.Subtract(this.draggedAppointment.ajv.Date);
 								dif = (int)ts.TotalDays;
 								DateTime date = sda.a().AddDays(dif);
 								difd = (int)sa.ajo.TotalDays;
@@ -703,18 +703,18 @@ namespace Janus.Windows.Schedule
 						ScheduleAppointmentOwner cs = this.c(point.X + ClientRectangle.Left + 1, this.zo + 10);
 						if (cs != null)
 						{
-							if (this.abo == DragType.ResizeRight)
+							if (this.dragType == DragType.ResizeRight)
 							{
 								// Resizing applies only when the hit owner holds abp's owner.
-								if (cs.a(this.abp.Owner))
-									this.abp.EndTime = dsa.a().AddDays(1);
+								if (cs.a(this.draggedAppointment.Owner))
+									this.draggedAppointment.EndTime = dsa.a().AddDays(1);
 							}
-							else if (this.abo == DragType.ResizeLeft)
+							else if (this.dragType == DragType.ResizeLeft)
 							{
-								if (cs.a(this.abp.Owner))
-									this.abp.StartTime = dsa.a();
+								if (cs.a(this.draggedAppointment.Owner))
+									this.draggedAppointment.StartTime = dsa.a();
 							}
-							else if (this.abp.akd != dsa.a() || this.abp.ajo.TotalHours < 24 || !cs.a(this.abp.Owner))
+							else if (this.draggedAppointment.akd != dsa.a() || this.draggedAppointment.ajo.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
 							{
 								int dif = 0;
 								int difd = 0;
@@ -724,7 +724,7 @@ namespace Janus.Windows.Schedule
 								{
 
 									DateTime start = sa.ajv.Date;
-									TimeSpan ts = start.Subtract(this.abp.ajv.Date);
+									TimeSpan ts = start.Subtract(this.draggedAppointment.ajv.Date);
 									dif = (int)ts.TotalDays;
 									sa.Owner = cs.Value;
 
@@ -809,7 +809,7 @@ namespace Janus.Windows.Schedule
 			if (this.J() != null)
 			{
 				ArrayList arrayList = new ArrayList();
-				PropertyDescriptorCollection descs = this.adk.GetItemProperties();
+				PropertyDescriptorCollection descs = this.listManager.GetItemProperties();
 				foreach (PropertyDescriptor pd in descs)
 				{
 					if (ShouldDataSourceValueSet(pd.Name))
@@ -860,7 +860,7 @@ namespace Janus.Windows.Schedule
 					// DoubleClick. Otherwise the new appointment is one slot long, for example
 					// 9:30–10:00 with yy = 30.
 					if (StartTime != DateTime.MinValue)
-						EndTime = StartTime.AddMinutes(this.yy);
+						EndTime = StartTime.AddMinutes(this.minuteInterval);
 					else
 						return;
 					ScheduleAppointment sa = new ScheduleAppointment(StartTime, EndTime);
@@ -902,11 +902,11 @@ namespace Janus.Windows.Schedule
 			if (this.AddNewMode == AddNewMode.Automatic && !this.agf)
 			{
 				// MinValue means there is no selected range.
-				if (!this.abu.Start.Equals(DateTime.MinValue))
+				if (!this.selectionRange.Start.Equals(DateTime.MinValue))
 				{
 					if (IsValidChar(e.KeyChar))
 					{
-						ScheduleAppointment sa = new ScheduleAppointment(this.abu.Start, this.abu.End);
+						ScheduleAppointment sa = new ScheduleAppointment(this.selectionRange.Start, this.selectionRange.End);
 						if (CurrentOwner != null)
 							sa.Owner = CurrentOwner.Value;
 						this.agl = AddAction.Typing;
@@ -916,7 +916,7 @@ namespace Janus.Windows.Schedule
 						if (this.appointments.Contains(sa))
 						{
 							if (sa.ajo.TotalHours < 24)
-								this.EnsureVisible(this.abu.Start);
+								this.EnsureVisible(this.selectionRange.Start);
 							this.agg = sa;
 							this.zn = true;
 							this.c(sa);
@@ -1188,54 +1188,54 @@ namespace Janus.Windows.Schedule
 				if (!dt.Equals(DateTime.MinValue))
 				{
 					this.aca = dt;
-					TimeSpan NewTimeSpan = new TimeSpan(0, this.yy, 0);
-					if (this.abo == DragType.ResizeLeft)
+					TimeSpan NewTimeSpan = new TimeSpan(0, this.minuteInterval, 0);
+					if (this.dragType == DragType.ResizeLeft)
 					{
-						if (this.ag() && csa != null && !csa.a(this.abp.Owner))
+						if (this.ag() && csa != null && !csa.a(this.draggedAppointment.Owner))
 						{
 							return;
 						}
 						// Left-resize keeps at least one slot, holding the start no later than one
 						// slot before the end.
-						if (dt > this.abp.EndTime.Subtract(NewTimeSpan))
+						if (dt > this.draggedAppointment.EndTime.Subtract(NewTimeSpan))
 						{
-							dt = this.abp.EndTime.Subtract(NewTimeSpan);
+							dt = this.draggedAppointment.EndTime.Subtract(NewTimeSpan);
 						}
-						if (dt != this.abp.StartTime)
+						if (dt != this.draggedAppointment.StartTime)
 						{
-							if (dt.Date != this.abp.StartTime.Date)
+							if (dt.Date != this.draggedAppointment.StartTime.Date)
 							{
-								this.abp.StartTime = dt;
+								this.draggedAppointment.StartTime = dt;
 							}
 							else
 							{
-								this.abp.StartTime = dt;
+								this.draggedAppointment.StartTime = dt;
 							}
 						}
 					}
-					else if (this.abo == DragType.ResizeRight)
+					else if (this.dragType == DragType.ResizeRight)
 					{
-						if (this.ag() && csa != null && !csa.a(this.abp.Owner))
+						if (this.ag() && csa != null && !csa.a(this.draggedAppointment.Owner))
 						{
 							return;
 						}
 						// One slot is added to the cursor's slot time to get the end, so the 10:00
 						// slot with yy = 30 gives 10:30. The end is kept at least one slot after
 						// the start.
-						dt = dt.AddMinutes(this.yy);
-						if (dt < this.abp.StartTime.Add(NewTimeSpan))
+						dt = dt.AddMinutes(this.minuteInterval);
+						if (dt < this.draggedAppointment.StartTime.Add(NewTimeSpan))
 						{
-							dt = this.abp.StartTime.Add(NewTimeSpan);
+							dt = this.draggedAppointment.StartTime.Add(NewTimeSpan);
 						}
-						if (dt != this.abp.EndTime)
+						if (dt != this.draggedAppointment.EndTime)
 						{
-							if (this.abp.EndTime.Date != dt.Date)
+							if (this.draggedAppointment.EndTime.Date != dt.Date)
 							{
-								this.abp.EndTime = dt;
+								this.draggedAppointment.EndTime = dt;
 							}
 							else
 							{
-								this.abp.EndTime = dt;
+								this.draggedAppointment.EndTime = dt;
 							}
 						}
 					}
@@ -1248,7 +1248,7 @@ namespace Janus.Windows.Schedule
 							sii = this.c(point.X, point.Y).Value;
 						}
 						if (dt != this.aba ||
-							(sii != null && !sii.Equals(this.abp.Owner)))
+							(sii != null && !sii.Equals(this.draggedAppointment.Owner)))
 						{
 							TimeSpan span = dt.Subtract(this.aba);
 							this.aba = this.aba.Add(span);
@@ -1265,7 +1265,7 @@ namespace Janus.Windows.Schedule
 								// long, it is placed at dt instead of being shifted by span.
 								if (sa.ajx.TotalHours >= 24 && this.ShowAllDayArea)
 								{
-									duration = new TimeSpan(0, this.yy, 0);
+									duration = new TimeSpan(0, this.minuteInterval, 0);
 								}
 								else
 								{

@@ -60,7 +60,7 @@ namespace Janus.Windows.Schedule
 
 		IList IJanusControl.Layouts
 		{
-			get { return this.adi; }
+			get { return this.layouts; }
 		}
 		#endregion
 
@@ -267,7 +267,7 @@ namespace Janus.Windows.Schedule
 
 		IList IJanusFieldOwner.StoredFilterConditions
 		{
-			get { return this.agt; }
+			get { return this.storedFilters; }
 		}
 		#endregion
 
@@ -352,7 +352,7 @@ namespace Janus.Windows.Schedule
 		[Browsable(false)]
 		public int MinuteInterval
 		{
-			get { return yy; }
+			get { return minuteInterval; }
 		}
 		/// <summary>
 		/// Timers are stopped before they are disposed, and the tick handler is detached first so
@@ -735,7 +735,7 @@ namespace Janus.Windows.Schedule
 						// range is taken from abu.
 						ScheduleAppointmentDateComparer ds = new ScheduleAppointmentDateComparer();
 						appointments.InternalArrayList.Sort(ds);
-						dt = abu.Start;
+						dt = selectionRange.Start;
 						DateTime startdate = dt.Date;
 
 						aca = startdate;
@@ -743,22 +743,22 @@ namespace Janus.Windows.Schedule
 
 						if (value == ScheduleView.WeekView || value == ScheduleView.MonthView)
 						{
-							dt = this.abu.End;
+							dt = this.selectionRange.End;
 							// An end on the same date or with a time part extends the range to the
 							// next midnight, so the last partial day is shown. An end exactly at
 							// midnight is used as it is.
 							if (dt.Date == startdate || dt.TimeOfDay != TimeSpan.Zero)
-								this.SetDateRange(new DateRange(startdate, this.abu.End.Date.AddDays(1d)));
+								this.SetDateRange(new DateRange(startdate, this.selectionRange.End.Date.AddDays(1d)));
 							else
-								this.SetDateRange(new DateRange(startdate, this.abu.End.Date));
+								this.SetDateRange(new DateRange(startdate, this.selectionRange.End.Date));
 						}
 						else
 						{
-							aca = aca.Add(this.abu.Start.TimeOfDay);
+							aca = aca.Add(this.selectionRange.Start.TimeOfDay);
 							abn = aca;
 							// In the day layout the selection covers exactly one interval of yy
 							// minutes.
-							this.SetDateRange(new DateRange(startdate, startdate.AddMinutes(yy)));
+							this.SetDateRange(new DateRange(startdate, startdate.AddMinutes(minuteInterval)));
 						}
 
 						#endregion
@@ -778,7 +778,7 @@ namespace Janus.Windows.Schedule
 						ScheduleAppointmentTimeComparer ds2 = new ScheduleAppointmentTimeComparer();
 						appointments.InternalArrayList.Sort(ds2);
 
-						dt = abu.Start;
+						dt = selectionRange.Start;
 						DateTime dt2 = dt.Date;
 
 						if (value == ScheduleView.DayView)
@@ -786,13 +786,13 @@ namespace Janus.Windows.Schedule
 							dt2 = dt2.Add(workingHourStart);
 							aca = dt2;
 							abn = dt2;
-							this.SetDateRange(new DateRange(dt2, dt2.AddMinutes(this.yy)));
+							this.SetDateRange(new DateRange(dt2, dt2.AddMinutes(this.minuteInterval)));
 						}
 						else
 						{
 							aca = dt2;
 							abn = dt2;
-							this.SetDateRange(new DateRange(dt2, this.abu.End));
+							this.SetDateRange(new DateRange(dt2, this.selectionRange.End));
 						}
 					}
 					#endregion
@@ -865,14 +865,14 @@ namespace Janus.Windows.Schedule
 			// one, and the first slot is duration / yy. With yy = 30, duration = 75 and minutes =
 			// 40, the first slot is 2 and (15 + 40) / 30 rounds up to 2 slots. CanOccupie repeats
 			// this calculation, so the two must stay in step.
-			renderDuration = (duration % yy + minutes) / yy;
-			if ((duration % yy + minutes) % yy != 0)
+			renderDuration = (duration % minuteInterval + minutes) / minuteInterval;
+			if ((duration % minuteInterval + minutes) % minuteInterval != 0)
 				renderDuration++;
 
 			if (renderDuration == 0)
 				renderDuration++;
 
-			position = duration / yy;
+			position = duration / minuteInterval;
 
 			int yStartVal = zo;
 			if (acf != null)
@@ -1259,14 +1259,14 @@ namespace Janus.Windows.Schedule
 			int renderDuration;
 			int position;
 
-			renderDuration = (duration % yy + minutes) / yy;
-			if ((duration % yy + minutes) % yy != 0)
+			renderDuration = (duration % minuteInterval + minutes) / minuteInterval;
+			if ((duration % minuteInterval + minutes) % minuteInterval != 0)
 				renderDuration++;
 
 			if (renderDuration == 0)
 				renderDuration++;
 
-			position = duration / yy;
+			position = duration / minuteInterval;
 
 			// Clamps the slot count to the end of the array, so an appointment running past the
 			// day only checks the slots that exist.
@@ -1393,14 +1393,14 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return zu;
+				return customDateFormat;
 			}
 
 			set
 			{
-				if (zu != value)
+				if (customDateFormat != value)
 				{
-					zu = value;
+					customDateFormat = value;
 					this.InvalidateSchedule();
 				}
 			}

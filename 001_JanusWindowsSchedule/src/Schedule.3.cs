@@ -101,7 +101,7 @@ namespace Janus.Windows.Schedule
 	    {
 		    get
 		    {
-			    return this.zv;
+			    return this.defaultAlphaMode;
 		    }
 
 		    set
@@ -117,9 +117,9 @@ namespace Janus.Windows.Schedule
                     throw new InvalidOperationException(JanusString.GetString("DefaultAlphaMode_NotEmpty"));
                 }
 
-                if (this.zv != value)
+                if (this.defaultAlphaMode != value)
                 {
-                    this.zv = value;
+                    this.defaultAlphaMode = value;
                     this.Invalidate();
                 }
             }
@@ -132,7 +132,7 @@ namespace Janus.Windows.Schedule
 	    {
 		    get
 		    {
-			    return this.zw;
+			    return this.defaultBackColorAlphaMode;
 		    }
 
 		    set
@@ -143,9 +143,9 @@ namespace Janus.Windows.Schedule
                     throw new InvalidEnumArgumentException();
                 }
 
-                if (value != this.zw)
+                if (value != this.defaultBackColorAlphaMode)
                 {
-                    this.zw = value;
+                    this.defaultBackColorAlphaMode = value;
                     this.Invalidate();
                 }
 
@@ -160,7 +160,7 @@ namespace Janus.Windows.Schedule
 	    {
 		    get
 		    {
-			    return this.zx;
+			    return this.defaultForeColorAlphaMode;
 		    }
 
 		    set
@@ -170,9 +170,9 @@ namespace Janus.Windows.Schedule
                     throw new InvalidEnumArgumentException();
                 }
 
-                if (value != this.zx)
+                if (value != this.defaultForeColorAlphaMode)
                 {
-                    this.zx = value;
+                    this.defaultForeColorAlphaMode = value;
                     this.Invalidate();
                 }
 
@@ -185,7 +185,7 @@ namespace Janus.Windows.Schedule
 	    {
 		    get
 		    {
-			    return this.zy;
+			    return this.defaultAlpha;
 		    }
 
 		    set
@@ -194,9 +194,9 @@ namespace Janus.Windows.Schedule
                 if (value < 0 || value > 255)
                     throw new ArgumentOutOfRangeException();
                 
-			    if(this.zy != value)
+			    if(this.defaultAlpha != value)
 			    {
-				    this.zy = value;
+				    this.defaultAlpha = value;
 				    this.Invalidate();
 			    }
 		    }
@@ -205,8 +205,8 @@ namespace Janus.Windows.Schedule
 	    [Description("Indicates whether the Tab key is handled by the control to select items.")]
 	    public bool AcceptsTab
         { 
-            get{ return zz;}
-            set { zz = value;}
+            get{ return acceptsTab;}
+            set { acceptsTab = value;}
         }        
                                                
         internal void DrawBackgroundImage(Graphics g,Rectangle bounds, Rectangle clipRectangle,Image image,Rectangle destRect)
@@ -229,7 +229,7 @@ namespace Janus.Windows.Schedule
             if(image != null)
             {
                 // Draw modes other than Tiled, Stretched or Centered draw no image.
-                switch (this.aab)
+                switch (this.backgroundImageDrawMode)
                 {
                     case ImageDrawMode.Tiled:
                         {
@@ -251,7 +251,7 @@ namespace Janus.Windows.Schedule
             // The watermark is drawn after the image, so it appears on top.
             if(this.WatermarkImage.Image != null)
             {
-            	this.aaa.Draw(g,clipRectangle);
+            	this.watermarkImage.Draw(g,clipRectangle);
             }
         }
 
@@ -263,18 +263,18 @@ namespace Janus.Windows.Schedule
             get
             {
                 // The watermark is created on first access.
-                if (aaa == null)
-                    aaa = new ScheduleWatermarkImage(this);
-                return aaa;
+                if (watermarkImage == null)
+                    watermarkImage = new ScheduleWatermarkImage(this);
+                return watermarkImage;
             }
         }
 
         public bool ShouldSerializeWatermarkImage()
         {
             // This returns false without creating the watermark when it was never accessed.
-            if (aaa == null)
+            if (watermarkImage == null)
                 return false;
-            return aaa.ShouldSerialize();
+            return watermarkImage.ShouldSerialize();
         }
 
         public void ResetWatermarkImage()
@@ -287,7 +287,7 @@ namespace Janus.Windows.Schedule
          [Description("Specifies how the background image of the Schedule is drawn")]
         public ImageDrawMode BackgroundImageDrawMode
         {
-        	get { return aab;}
+        	get { return backgroundImageDrawMode;}
         	set
         	{
 	            if(!Enum.IsDefined(typeof(ImageDrawMode),(int)value))
@@ -295,9 +295,9 @@ namespace Janus.Windows.Schedule
                     throw new InvalidEnumArgumentException();
                 }
                 
-                if (value != this.aab)
+                if (value != this.backgroundImageDrawMode)
                 {
-                    this.aab = value;
+                    this.backgroundImageDrawMode = value;
                     // Only the aac region is repainted.
                     this.Invalidate(aac);                 
                 }        	    
@@ -423,12 +423,12 @@ namespace Janus.Windows.Schedule
 
         internal Font DayViewFont
         {
-            get { return aae; }
+            get { return dayViewFont; }
             set
             {
-                if (aae != value)
+                if (dayViewFont != value)
                 {
-                    aae = value;
+                    dayViewFont = value;
                     if (view == ScheduleView.DayView)
                         UpdateLayout();
                 }
@@ -444,7 +444,7 @@ namespace Janus.Windows.Schedule
             {
                 // A null field means the font is inherited from the outer control, or DefaultFont
                 // when there is none. Reset sets it back to null.
-                if (this.aaf == null)
+                if (this.monthFont == null)
                 {
                     Control control = ControlUtilities.GetOuterControl(this);
                     if (control == null)
@@ -453,13 +453,13 @@ namespace Janus.Windows.Schedule
                     }
                     return control.Font;
                 }
-                return this.aaf;
+                return this.monthFont;
             }
             set
             {
-                if (this.aaf != value)
+                if (this.monthFont != value)
                 {
-                    this.aaf = value;                    
+                    this.monthFont = value;                    
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when month view is showing.
                     UpdateFonts();
@@ -471,7 +471,7 @@ namespace Janus.Windows.Schedule
         
         public bool ShouldSerializeMonthFont()
         {
-        	return (this.aaf != null);
+        	return (this.monthFont != null);
         }
         
         public void ResetMonthFont()
@@ -520,7 +520,7 @@ namespace Janus.Windows.Schedule
             owners.Clear();            
             formatConditions.Clear();
             FilterCondition = null;
-            agt.Clear();
+            storedFilters.Clear();
             
             yi.Reset();
             ym.Reset();
@@ -564,7 +564,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                if (this.aaj == null)
+                if (this.weekFont == null)
                 {
                     Control control = ControlUtilities.GetOuterControl(this);
                     if (control == null)
@@ -573,13 +573,13 @@ namespace Janus.Windows.Schedule
                     }
                     return control.Font;
                 }
-                return this.aaj;
+                return this.weekFont;
             }
             set
             {
-                if (this.aaj != value)
+                if (this.weekFont != value)
                 {
-                    this.aaj = value;                    
+                    this.weekFont = value;                    
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when week view is showing.
                     UpdateFonts();
@@ -591,7 +591,7 @@ namespace Janus.Windows.Schedule
         
         public bool ShouldSerializeWeekFont()
         {
-        	return (this.aaj != null);
+        	return (this.weekFont != null);
         }
         
         public void ResetWeekFont()
@@ -656,7 +656,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                if (this.aak == null)
+                if (this.dayFont == null)
                 {
                     Control control = ControlUtilities.GetOuterControl(this);
                     if (control == null)
@@ -665,13 +665,13 @@ namespace Janus.Windows.Schedule
                     }
                     return control.Font;
                 }
-                return this.aak;
+                return this.dayFont;
             }
             set
             {
-                if (this.aak != value)
+                if (this.dayFont != value)
                 {
-                    this.aak = value;                    
+                    this.dayFont = value;                    
                     // Row heights are recalculated on every change, but the layout is only rebuilt
                     // when day view is showing.
                     UpdateFonts();
@@ -683,7 +683,7 @@ namespace Janus.Windows.Schedule
         
         public bool ShouldSerializeDayFont()
         {
-        	return (this.aak != null);
+        	return (this.dayFont != null);
         }
         
         public void ResetDayFont()
@@ -696,17 +696,17 @@ namespace Janus.Windows.Schedule
             base.OnParentFontChanged(e);
             // This only reacts when the current view inherits its font; an explicitly set font is
             // unaffected.
-            if(this.aak == null && this.view == ScheduleView.DayView)
+            if(this.dayFont == null && this.view == ScheduleView.DayView)
             {
                 UpdateFonts();
                 UpdateLayout();
             }
-            else if(this.aaj == null && this.view == ScheduleView.WeekView)
+            else if(this.weekFont == null && this.view == ScheduleView.WeekView)
             {
                 UpdateFonts();
                 UpdateLayout();
             }
-            else if(this.aaf == null && this.view == ScheduleView.MonthView)
+            else if(this.monthFont == null && this.view == ScheduleView.MonthView)
             {
                 UpdateFonts();
                 UpdateLayout();
@@ -718,12 +718,12 @@ namespace Janus.Windows.Schedule
         [Description("Indicates wheter the day-navigation buttons are displayed")]
         public bool DayNavigationButtons
         {
-            get { return aal; }
+            get { return dayNavigationButtons; }
             set
             {
-                if(this.aal != value)
+                if(this.dayNavigationButtons != value)
                 {
-                	aal = value;
+                	dayNavigationButtons = value;
 	                // The setting is stored even before acf exists.
 	                if(acf != null)
 	                    acf.SetNavigationStyle(value);
@@ -764,7 +764,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return aan;
+                return dayStartHour;
             }
             set
             {
@@ -774,9 +774,9 @@ namespace Janus.Windows.Schedule
                     throw new ArgumentException(JanusString.GetString("ValidHourRange"));
                 if (value < 0 || value > 23)
                     throw new ArgumentException(JanusString.GetString("HourValidRange"));
-                if(aan != value)
+                if(dayStartHour != value)
                 {
-                	aan = value;
+                	dayStartHour = value;
 	                // The first visible time is adjusted to stay inside the new hour range.
 	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
 	                if(view == ScheduleView.DayView)
@@ -791,7 +791,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return aao;
+                return dayEndHour;
             }
             set
             {
@@ -801,9 +801,9 @@ namespace Janus.Windows.Schedule
                     throw new ArgumentException(JanusString.GetString("ValidHourRange"));
                 if (value < 1 || value > 24)
                     throw new ArgumentException(JanusString.GetString("HourValidRangeEnd"));
-                if(aao != value)
+                if(dayEndHour != value)
                 {
-                	aao = value;
+                	dayEndHour = value;
 	                this.FirstVisibleTime = this.AdjustVisibleTime(FirstVisibleTime);                
 	                if(this.view == ScheduleView.DayView)
 	                    UpdateLayout();
@@ -823,20 +823,20 @@ namespace Janus.Windows.Schedule
             	{
 		            workingHourStart = value;
 		            
-		            DateTime app = abu.Start;
+		            DateTime app = selectionRange.Start;
 		            
 		            // SetTimeInterval is called again only when abu spans exactly one yy-minute
 		            // slot starting at the new work start time.
 		            if(app.TimeOfDay == workingHourStart)
 		            {
-		            	app = abu.End;
-		            	if(app.TimeOfDay == this.workingHourStart.Add(new TimeSpan(0,yy,0)))
+		            	app = selectionRange.End;
+		            	if(app.TimeOfDay == this.workingHourStart.Add(new TimeSpan(0,minuteInterval,0)))
 		            	{
-		            		app = abu.Start;
+		            		app = selectionRange.Start;
 		            		app = app.Date;
 		            		DateTime start = app.Add(workingHourStart);
-		            		app = abu.Start;
-		            		SetTimeInterval(start,app.AddMinutes(yy));
+		            		app = selectionRange.Start;
+		            		SetTimeInterval(start,app.AddMinutes(minuteInterval));
 		            	}
 		            }
 		            
@@ -961,7 +961,7 @@ namespace Janus.Windows.Schedule
             {
                 // This is the row index from the visible start hour in yy-minute slots. For
                 // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
-                int hour = ((int)date.TimeOfDay.TotalMinutes - this.aan * 60)/yy;
+                int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
                 int vcount = (ClientRectangle.Height - zo)/aar;
                 if(aci != null)
                 {
@@ -1023,7 +1023,7 @@ namespace Janus.Windows.Schedule
             
             if(view == ScheduleView.DayView)
             {
-                int hour = ((int)date.TimeOfDay.TotalMinutes - this.aan * 60)/yy;
+                int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
                 int vcount = (ClientRectangle.Height - zo)/aar;                               
                 if(aci != null)
                 {
@@ -1050,32 +1050,32 @@ namespace Janus.Windows.Schedule
 
         private void FinishDragOperation()
         {
-            if(abo != DragType.None)
+            if(dragType != DragType.None)
             { 
               AppointmentChange type = AppointmentChange.EndTime;
-              abp.Editing = false;
+              draggedAppointment.Editing = false;
               // Only the left edge changes the start; every other drag type is reported as an
               // end-time change.
-              if(abo == DragType.ResizeLeft)
+              if(dragType == DragType.ResizeLeft)
               {
                   type = AppointmentChange.StartTime;
               }
               
               // A resize that ends where it started raises no event and writes nothing back.
-              if(abp.StartTime != aax || abp.EndTime != aay)
+              if(draggedAppointment.StartTime != aax || draggedAppointment.EndTime != aay)
               {
-                  DateTime newStart = abp.InternalStartTime;
-                  DateTime newEnd = abp.InternalEndTime;
+                  DateTime newStart = draggedAppointment.InternalStartTime;
+                  DateTime newEnd = draggedAppointment.InternalEndTime;
                   // The original times are restored before AppointmentChanging is raised, so
                   // handlers see the old values on the appointment and the new value only as
                   // ProposedValue.
-                  abp.InternalStartTime = aax;
-                  abp.InternalEndTime = aay;
-                  abp.InternalDuration = aaz;
+                  draggedAppointment.InternalStartTime = aax;
+                  draggedAppointment.InternalEndTime = aay;
+                  draggedAppointment.InternalDuration = aaz;
                   bool cancel = false;
                   if(type == AppointmentChange.StartTime)
                   {
-                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(abp, AppointmentChange.StartTime, newStart);
+                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(draggedAppointment, AppointmentChange.StartTime, newStart);
                       OnAppointmentChanging(args);
                       // A handler may replace ProposedValue; it must remain a DateTime or this
                       // cast throws.
@@ -1084,7 +1084,7 @@ namespace Janus.Windows.Schedule
                   }
                   else if(type == AppointmentChange.EndTime)
                   {
-                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(abp, AppointmentChange.EndTime, newEnd);
+                      AppointmentChangeCancelEventArgs args = new AppointmentChangeCancelEventArgs(draggedAppointment, AppointmentChange.EndTime, newEnd);
                       OnAppointmentChanging(args);
                       newEnd = (DateTime)args.ProposedValue;
                       cancel = args.Cancel;
@@ -1093,7 +1093,7 @@ namespace Janus.Windows.Schedule
                   // the layout is rebuilt.
                   if (cancel)
                   {
-                      SetAppointmentData(abp.ParentItem, abp, EditType.Change);
+                      SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
                       zn = true;                      
                       UpdateLayout();
                   }
@@ -1101,11 +1101,11 @@ namespace Janus.Windows.Schedule
                   {
                       // Only the side reported in the event can differ from the drag result,
                       // because the other side keeps the value read before the restore.
-                      abp.InternalStartTime = newStart;
-                      abp.InternalEndTime = newEnd;                      
+                      draggedAppointment.InternalStartTime = newStart;
+                      draggedAppointment.InternalEndTime = newEnd;                      
                       zn = true;                      
-                      SetAppointmentData(abp.ParentItem, abp, EditType.Change);
-                      UpdateAppointment(abp , type);
+                      SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
+                      UpdateAppointment(draggedAppointment , type);
                   }
               }
             }
@@ -1127,7 +1127,7 @@ namespace Janus.Windows.Schedule
                     foreach(ScheduleAppointment app in this.abb)
                     {
                         appointments.Remove(app);
-                        zc.Remove(app);
+                        allAppointments.Remove(app);
                     }
                     
                     abi = true;
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.Schedule
                     {
                         // A drop outside the dragged appointment's owner writes every selected
                         // appointment back to its data.
-                        if(!abh.Contains(abp.InternalOwner))
+                        if(!abh.Contains(draggedAppointment.InternalOwner))
                         {
                             foreach(ScheduleAppointment app in ss)
                             {
@@ -1164,13 +1164,13 @@ namespace Janus.Windows.Schedule
                 // appointment to its pre-drag time with its duration kept. MoveSelected then
                 // applies the move once. For example, with aax at 9:00 and a drop at 11:00, durat
                 // is -2h here and +2h at MoveSelected.
-                if (abp.StartTime != aax)
+                if (draggedAppointment.StartTime != aax)
                 {
-                    DateTime st = abp.InternalStartTime;
-                    TimeSpan durat = this.aax.Subtract(abp.InternalStartTime);
+                    DateTime st = draggedAppointment.InternalStartTime;
+                    TimeSpan durat = this.aax.Subtract(draggedAppointment.InternalStartTime);
                     // The owner is read before the loop below reassigns InternalOwner on the
                     // selection.
-                    ScheduleAppointmentOwner owner = GetOwner(abp.Owner);
+                    ScheduleAppointmentOwner owner = GetOwner(draggedAppointment.Owner);
 
                     foreach (ScheduleAppointment app in ss)
                     {                            
@@ -1200,11 +1200,11 @@ namespace Janus.Windows.Schedule
                         MoveSelected(durat, owner);
                     }
                 }                
-                else if(IsResourceAware && abh != null && !abh.Contains(abp.InternalOwner))
+                else if(IsResourceAware && abh != null && !abh.Contains(draggedAppointment.InternalOwner))
                 {
                     // The previous owner is captured once and passed to every DroppingAppointment
                     // event.
-                    object obj = abp.Owner;
+                    object obj = draggedAppointment.Owner;
                     foreach(ScheduleAppointment app in ss)
                     {
                         app.InternalOwner = abh.Value;
@@ -1239,22 +1239,22 @@ namespace Janus.Windows.Schedule
         {
             // This returns false when adk is null or the change kind is not listed; otherwise it
             // reports whether the member for that kind is set.
-            if(adk != null)
+            if(listManager != null)
             {
                 switch(type)
                 {
                     case AppointmentChange.EndTime:                       
-                        return adu != null;
+                        return endTimeProperty != null;
                     case AppointmentChange.StartTime:
-                        return adt != null;
+                        return startTimeProperty != null;
                     case AppointmentChange.Owner:
-                        return ads != null;
+                        return ownerProperty != null;
                     case AppointmentChange.Text:
-                        return adv != null;
+                        return textProperty != null;
                     case AppointmentChange.Description:
-                        return adw != null;
+                        return descriptionProperty != null;
                     case AppointmentChange.RecurrencePattern:
-                        return adx != null;
+                        return recurrenceInfoProperty != null;
                 }
             }
             return false;

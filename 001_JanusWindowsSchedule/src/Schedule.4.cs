@@ -28,42 +28,42 @@ namespace Janus.Windows.Schedule
             switch (change)
             {
                 case AppointmentChange.EndTime:
-                    if (this.adu != null && this.aat)
+                    if (this.endTimeProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.StartTime:
-                    if (this.adt != null && this.aat)
+                    if (this.startTimeProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Owner:
-                    if (this.ads != null && this.aat)
+                    if (this.ownerProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Text:
-                    if (this.adv != null && this.aat)
+                    if (this.textProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.RecurrencePattern:
-                    if (this.adx != null && this.aat)
+                    if (this.recurrenceInfoProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Description:
-                    if (this.adw != null && this.aat)
+                    if (this.descriptionProperty != null && this.aat)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
@@ -115,9 +115,9 @@ namespace Janus.Windows.Schedule
                                 
             }
             else
-            if (abd)
+            if (dragStarted)
             {
-                if(abo != DragType.None)
+                if(dragType != DragType.None)
                 {
                     e.UseDefaultCursors = false;
 
@@ -148,7 +148,7 @@ namespace Janus.Windows.Schedule
             {
                 // An empty aav means no colour was set, and a default is derived: a fixed colour
                 // for an Office2003 grid in the single-day view, otherwise ControlDark.
-                if (this.aav.IsEmpty)
+                if (this.gridColor.IsEmpty)
                 {
                     if(GetAreaStyle(ScheduleArea.GridLine) == Janus.Windows.Schedule.VisualStyle.Office2003 &&
                         this.view == ScheduleView.SingleDay)
@@ -157,13 +157,13 @@ namespace Janus.Windows.Schedule
                     return SystemColors.ControlDark;
                     
                 }
-                return this.aav;
+                return this.gridColor;
             }
             set
             {
-                if (this.aav != value)
+                if (this.gridColor != value)
                 {
-                    this.aav = value;
+                    this.gridColor = value;
                     this.Invalidate();
                 }
             }
@@ -174,7 +174,7 @@ namespace Janus.Windows.Schedule
         public bool ShouldSerializeGridLineColor()
         {
             // Only an explicitly set colour is serialized; the derived default is not.
-            return (!aav.IsEmpty);
+            return (!gridColor.IsEmpty);
         }
         /// <summary>
         /// Reset GridLineColor value to default color.
@@ -209,7 +209,7 @@ namespace Janus.Windows.Schedule
             // Returns true only when abp.startDate equals aax and at least one listed day is
             // missing from zf. An empty list gives false, and every item must be a DateTime or the
             // cast throws.
-            if (this.abp.startDate == this.aax)
+            if (this.draggedAppointment.startDate == this.aax)
                 foreach (DateTime day in appointments)
                     if (!this.dates.Contains(day))
                         return true;
@@ -245,7 +245,7 @@ namespace Janus.Windows.Schedule
         {
             base.OnDragOver (e);
 
-            if (this.abd && this.abo == DragType.None)
+            if (this.dragStarted && this.dragType == DragType.None)
             {
                 // Copy needs Control alone; Control together with Shift or Alt still gives Move.
                 if (this.abc && ModifierKeys == Keys.Control)
@@ -322,7 +322,7 @@ namespace Janus.Windows.Schedule
                         if (day == now.Date)
                         {
                             start = this.aca.Add(delta);
-                            end = start.AddMinutes(this.yy);
+                            end = start.AddMinutes(this.minuteInterval);
                             if (start.TimeOfDay.TotalHours >= this.DayEndHour || start.TimeOfDay.TotalHours < this.DayStartHour)
                             {
                                 return;
@@ -336,7 +336,7 @@ namespace Janus.Windows.Schedule
                     else
                     {
                         start = this.aca.Add(delta);
-                        end = start.AddMinutes(this.yy);
+                        end = start.AddMinutes(this.minuteInterval);
 
                         if (keyData == Keys.Left)
                         {
@@ -443,24 +443,24 @@ namespace Janus.Windows.Schedule
                 // The threshold is acg plus one yy-minute step per vertical scroll position. For
                 // example, acg 08:00, position 4 and yy 30 give 10:00, and a selection ending
                 // after that scrolls down one row.
-                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.GetVerticalScroll().GetPosition() * this.yy, 0));
-                if (this.abu.End.TimeOfDay > extendedStartTOD)
+                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.GetVerticalScroll().GetPosition() * this.minuteInterval, 0));
+                if (this.selectionRange.End.TimeOfDay > extendedStartTOD)
                 {
                     this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
                 }
-                else if (this.abu.End.TimeOfDay == TimeSpan.Zero)
+                else if (this.selectionRange.End.TimeOfDay == TimeSpan.Zero)
                 {
                     // An end at exactly midnight that is later than the start means the selection
                     // runs to the end of the day, which also scrolls down one row. A zero-length
                     // range at midnight does not scroll.
-                    if (this.abu.End > this.abu.Start)
+                    if (this.selectionRange.End > this.selectionRange.Start)
                     {
                         this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
                     }
                 }
                 else
                 {
-                    if (this.abu.Start.TimeOfDay < this.acg)
+                    if (this.selectionRange.Start.TimeOfDay < this.acg)
                     {
                         this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() - 1);
                     }
@@ -477,7 +477,7 @@ namespace Janus.Windows.Schedule
                     bool found = false;
                     foreach (DateTime day in dates)
                     {
-                        if (day.Date == abu.Start.Date)
+                        if (day.Date == selectionRange.Start.Date)
                         {
                             found = true;
                             break;
@@ -629,7 +629,7 @@ namespace Janus.Windows.Schedule
                                         // CurrentOwner.
                                         this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
                                         this.abn = this.aca;
-                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
                                         this.Invalidate();
 
                                         // Scroll only when the new column lies to the left of the
@@ -680,7 +680,7 @@ namespace Janus.Windows.Schedule
 
                                         this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
                                         this.abn = this.aca;
-                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
                                         this.Invalidate();
 
                                         // This keeps the new column inside the DayColumns-wide
@@ -711,7 +711,7 @@ namespace Janus.Windows.Schedule
                         }
                         else
                         {
-                            delta = new TimeSpan(0, -this.yy, 0);
+                            delta = new TimeSpan(0, -this.minuteInterval, 0);
                         }
                         break;
                     case Keys.Down:
@@ -725,7 +725,7 @@ namespace Janus.Windows.Schedule
                         }
                         else
                         {
-                            delta = new TimeSpan(0, this.yy, 0);
+                            delta = new TimeSpan(0, this.minuteInterval, 0);
                         }
                         break;
                 }
@@ -738,11 +738,11 @@ namespace Janus.Windows.Schedule
         private void EnsureSelectionDateRange()
         {
             // The selection is clamped into aev..aeu before it is clipped to the shown days.
-            if (this.abu.Start < this.minDate)
+            if (this.selectionRange.Start < this.minDate)
             {
                 this.SetSelectionDateRange(this.minDate, this.SelectedDays.End);
             }
-            if (this.abu.End.Date > this.maxDate)
+            if (this.selectionRange.End.Date > this.maxDate)
             {
                 this.SetSelectionDateRange(this.SelectedDays.Start, this.maxDate);
             }
@@ -766,20 +766,20 @@ namespace Janus.Windows.Schedule
                     else
                     {
                         this.aca = this.dates[0].Add(this.aca.TimeOfDay);
-                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.yy)));
+                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
                     }
                     this.abn = this.aca;
                 }
                 else
                 {
-                    DateTime start = this.abu.Start;
+                    DateTime start = this.selectionRange.Start;
                     DateTime end = this.SelectedDays.End;
 
-                    if (!this.dates.Contains(this.abu.Start.Date))
+                    if (!this.dates.Contains(this.selectionRange.Start.Date))
                     {
                         start = this.dates[0];
                     }
-                    if (!this.dates.Contains(this.abu.End.Date))
+                    if (!this.dates.Contains(this.selectionRange.End.Date))
                     {
                         // The end is exclusive, so it is the day after the last shown date. For
                         // example, a last shown date of the 14th gives an end of the 15th at
@@ -920,7 +920,7 @@ namespace Janus.Windows.Schedule
                         if (nextAppointmentRectangle.GetAppointment().StartTime > start)
                             start = nextAppointmentRectangle.GetAppointment().StartTime;
 
-                        this.SetSelectionDateRange(start, start.AddMinutes(this.yy));
+                        this.SetSelectionDateRange(start, start.AddMinutes(this.minuteInterval));
                         break;
                     }
                 }
@@ -948,7 +948,7 @@ namespace Janus.Windows.Schedule
                         if (nextAppointmentRectangle.GetAppointment().StartTime > start)
                             start = nextAppointmentRectangle.GetAppointment().StartTime;
 
-                        this.SetSelectionDateRange(start, start.AddMinutes(this.yy));
+                        this.SetSelectionDateRange(start, start.AddMinutes(this.minuteInterval));
                         break;
                     }
                 }
@@ -956,11 +956,11 @@ namespace Janus.Windows.Schedule
 
             if (this.IsGroupingOrganizerMode())
             {
-                EnsureVisible(this.abu.Start, this.CurrentOwner);
+                EnsureVisible(this.selectionRange.Start, this.CurrentOwner);
             }
             else
             {
-                EnsureVisible(this.abu.Start);
+                EnsureVisible(this.selectionRange.Start);
             }
 
             // With abz cleared, the next SelectNextAppointmentRow starts from abu.Start.
@@ -972,7 +972,7 @@ namespace Janus.Windows.Schedule
         {
             bool isValid = false;
             ScheduleAppointment nextAppointment = null;
-            DateTime appointmentsStartDayTime = this.abu.Start;
+            DateTime appointmentsStartDayTime = this.selectionRange.Start;
 
 
 
@@ -1089,7 +1089,7 @@ namespace Janus.Windows.Schedule
             {
                 this.selectedAppointments.Reset();
                 ScheduleAppointment newTaskRef = nextAppointmentRectangle.GetAppointment();
-                this.abt = newTaskRef;
+                this.currentAppointment = newTaskRef;
                 newTaskRef.Selected = true;
                 // Appointments longer than a day are brought into view by their column rather than
                 // by the appointment itself.
@@ -1108,7 +1108,7 @@ namespace Janus.Windows.Schedule
             else
             {
                 this.selectedAppointments.Clear();
-                this.abt = null;
+                this.currentAppointment = null;
                 this.abz = null;
                 // The sound plays only when appointments were found but none lay in the direction
                 // of travel.
@@ -1151,7 +1151,7 @@ namespace Janus.Windows.Schedule
                     if (nextAppointmentRectangle != null)
                     {
                         this.selectedAppointments.Reset();
-                        this.abt = nextAppointmentRectangle.GetAppointment();
+                        this.currentAppointment = nextAppointmentRectangle.GetAppointment();
                         nextAppointmentRectangle.GetAppointment().Selected = true;
                         // The editor opens only when act is set; selecting and scrolling happen
                         // either way.
@@ -1164,7 +1164,7 @@ namespace Janus.Windows.Schedule
                     else
                     {
                         this.selectedAppointments.Clear();
-                        this.abt = null;
+                        this.currentAppointment = null;
                         this.abz = null;
                     }
                 }

@@ -79,15 +79,15 @@ namespace Janus.Windows.Schedule
 				DateTime dateTime;
 				if (keyData == Keys.End)
 				{
-					dateTime = abu.Start;
+					dateTime = selectionRange.Start;
 					dateTime2 = dateTime.Date;
 					dateTime3 = DateTime.MinValue;
 					if (view == ScheduleView.DayView)
 					{
 						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
 						// 30, the slot is 16:30–17:00.
-						dateTime3 = dateTime2.Add(workingHourEnd.Subtract(new TimeSpan(0, yy, 0)));
-						a(new DateRange(dateTime3, dateTime3.AddMinutes(yy)));
+						dateTime3 = dateTime2.Add(workingHourEnd.Subtract(new TimeSpan(0, minuteInterval, 0)));
+						a(new DateRange(dateTime3, dateTime3.AddMinutes(minuteInterval)));
 						EnsureVisible(dateTime3);
 					}
 					else if (view == ScheduleView.WeekView)
@@ -98,7 +98,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						dateTime = abu.Start;
+						dateTime = selectionRange.Start;
 						dateTime3 = e(dateTime.Date);
 						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
 					}
@@ -113,13 +113,13 @@ namespace Janus.Windows.Schedule
 				}
 				if (keyData == Keys.Home)
 				{
-					dateTime = abu.Start;
+					dateTime = selectionRange.Start;
 					dateTime4 = dateTime.Date;
 					dateTime5 = DateTime.MinValue;
 					if (view == ScheduleView.DayView)
 					{
 						dateTime5 = dateTime4.Add(workingHourStart);
-						a(new DateRange(dateTime5, dateTime5.AddMinutes(yy)));
+						a(new DateRange(dateTime5, dateTime5.AddMinutes(minuteInterval)));
 						EnsureVisible(dateTime5);
 					}
 					else if (view == ScheduleView.WeekView)
@@ -130,7 +130,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						dateTime = abu.Start;
+						dateTime = selectionRange.Start;
 						dateTime5 = f(dateTime.Date);
 						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
 					}
@@ -142,13 +142,13 @@ namespace Janus.Windows.Schedule
 					}
 					return true;
 				}
-				if (!abd)
+				if (!dragStarted)
 				{
 					bool flag = false;
 					TimeSpan timeSpan = TimeSpan.Zero;
 					if (keyData == Keys.Tab || keyData == (Keys.Shift | Keys.Tab))
 					{
-						if (zz)
+						if (acceptsTab)
 						{
 							if (b(keyData))
 							{
@@ -231,11 +231,11 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Up:
 						if (view == ScheduleView.DayView)
 						{
-							timeSpan = TimeSpan.FromMinutes(-yy);
-							dateTime = abu.Start;
+							timeSpan = TimeSpan.FromMinutes(-minuteInterval);
+							dateTime = selectionRange.Start;
 							if (dateTime.Hour == DayStartHour)
 							{
-								dateTime = abu.Start;
+								dateTime = selectionRange.Start;
 								if (dateTime.Minute == 0)
 								{
 									return true;
@@ -243,7 +243,7 @@ namespace Janus.Windows.Schedule
 							}
 							// Shift+Up must not carry abn into the previous day while abn is still
 							// the start of the range.
-							if (abn.Date != abn.Add(timeSpan).Date && abn == abu.Start)
+							if (abn.Date != abn.Add(timeSpan).Date && abn == selectionRange.Start)
 							{
 								return true;
 							}
@@ -257,8 +257,8 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Down:
 						if (view == ScheduleView.DayView)
 						{
-							timeSpan = TimeSpan.FromMinutes(yy);
-							dateTime = abu.End;
+							timeSpan = TimeSpan.FromMinutes(minuteInterval);
+							dateTime = selectionRange.End;
 							// Stops at DayEndHour, and also when End falls exactly on midnight,
 							// because the whole hours of TimeOfDay are then 0.
 							int num3 = (int)dateTime.TimeOfDay.TotalHours;
@@ -294,7 +294,7 @@ namespace Janus.Windows.Schedule
 								}
 								if (view == ScheduleView.DayView)
 								{
-									a(new DateRange(abn, aca.AddMinutes(yy)));
+									a(new DateRange(abn, aca.AddMinutes(minuteInterval)));
 								}
 								else
 								{
@@ -313,15 +313,15 @@ namespace Janus.Windows.Schedule
 								{
 									// If abn has only reached the current End, it steps once more
 									// so that the range actually grows by one slot.
-									if (abn == abu.End)
+									if (abn == selectionRange.End)
 									{
 										abn = abn.Add(timeSpan);
 									}
-									a(new DateRange(abu.Start, abn));
+									a(new DateRange(selectionRange.Start, abn));
 								}
 								else
 								{
-									a(new DateRange(abu.Start, abn.AddDays(1.0)));
+									a(new DateRange(selectionRange.Start, abn.AddDays(1.0)));
 								}
 							}
 							else if (abn == aca && view == ScheduleView.DayView)
@@ -329,11 +329,11 @@ namespace Janus.Windows.Schedule
 								if (timeSpan < TimeSpan.Zero && keyData == (Keys.Shift | Keys.Up))
 								{
 									abn = abn.Add(timeSpan);
-									a(new DateRange(abn, abu.End));
+									a(new DateRange(abn, selectionRange.End));
 								}
 								else
 								{
-									a(new DateRange(abn, abn.AddMinutes(yy)));
+									a(new DateRange(abn, abn.AddMinutes(minuteInterval)));
 								}
 							}
 							else
@@ -672,25 +672,25 @@ namespace Janus.Windows.Schedule
 					{
 						selectedAppointments.a();
 					}
-					abt = appointment;
+					currentAppointment = appointment;
 					appointment.Selected = !appointment.Selected;
 				}
 				else if (Control.ModifierKeys == Keys.Shift)
 				{
-					if (abt == null || !ace)
+					if (currentAppointment == null || !ace)
 					{
 						selectedAppointments.a();
-						abt = appointment;
+						currentAppointment = appointment;
 						m(appointment);
 					}
 					else
 					{
-						ArrayList arrayList = (ag() ? appointments.a(abt, appointment, CurrentOwner.Value) : appointments.a(abt, appointment));
+						ArrayList arrayList = (ag() ? appointments.a(currentAppointment, appointment, CurrentOwner.Value) : appointments.a(currentAppointment, appointment));
 						// abt is kept across aez.a() so that the Shift anchor survives the
 						// clearing of the selection.
-						ScheduleAppointment scheduleAppointment = abt;
+						ScheduleAppointment scheduleAppointment = currentAppointment;
 						selectedAppointments.a();
-						abt = scheduleAppointment;
+						currentAppointment = scheduleAppointment;
 						if (arrayList.Count > 0)
 						{
 							foreach (ScheduleAppointment item in arrayList)
@@ -706,7 +706,7 @@ namespace Janus.Windows.Schedule
 					{
 						selectedAppointments.a();
 					}
-					abt = appointment;
+					currentAppointment = appointment;
 					m(appointment);
 				}
 			}
@@ -732,18 +732,18 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return abu;
+				return selectionRange;
 			}
 			set
 			{
 				// aca is reassigned after w(), so the anchor always ends on the new Start.
-				if (abu.Start != value.Start || abu.End != value.End)
+				if (selectionRange.Start != value.Start || selectionRange.End != value.End)
 				{
-					abu = value;
+					selectionRange = value;
 					OnSelectedDaysChanged(EventArgs.Empty);
-					aca = abu.Start;
+					aca = selectionRange.Start;
 					w();
-					aca = abu.Start;
+					aca = selectionRange.Start;
 					Invalidate();
 				}
 			}
@@ -759,9 +759,9 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void a(DateRange range)
 		{
-			if (abu.Start != range.Start || abu.End != range.End)
+			if (selectionRange.Start != range.Start || selectionRange.End != range.End)
 			{
-				abu = range;
+				selectionRange = range;
 				OnSelectedDaysChanged(EventArgs.Empty);
 			}
 		}
@@ -819,7 +819,7 @@ namespace Janus.Windows.Schedule
 			}
 			if ((int)time.TotalHours > DayEndHour)
 			{
-				return new TimeSpan(DayEndHour - 1, 60 - yy, 0);
+				return new TimeSpan(DayEndHour - 1, 60 - minuteInterval, 0);
 			}
 			return time;
 		}
@@ -898,15 +898,15 @@ namespace Janus.Windows.Schedule
 				Invalidate();
 				return;
 			}
-			if (abu.Start > DateTime.MinValue)
+			if (selectionRange.Start > DateTime.MinValue)
 			{
-				DateTime dateTime = abu.Start.Date;
+				DateTime dateTime = selectionRange.Start.Date;
 				do
 				{
 					b(dateTime);
 					dateTime = dateTime.AddDays(1.0);
 				}
-				while (dateTime <= abu.End);
+				while (dateTime <= selectionRange.End);
 			}
 		}
 
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.Schedule
 			}
 			d((ScheduleAppointment)null);
 			d(DateTime.MinValue);
-			if (abd)
+			if (dragStarted)
 			{
 				return;
 			}
@@ -1191,19 +1191,19 @@ namespace Janus.Windows.Schedule
 							// that both the old and the new ranges are repainted.
 							if (dateTime < aca)
 							{
-								if (dateTime != abu.Start)
+								if (dateTime != selectionRange.Start)
 								{
 									A();
-									DateTime rangeEnd = ((view != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(yy));
+									DateTime rangeEnd = ((view != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(minuteInterval));
 									a(dateTime, rangeEnd);
 									A();
 								}
 							}
-							else if (dateTime != abu.Start || dateTime != abu.End)
+							else if (dateTime != selectionRange.Start || dateTime != selectionRange.End)
 							{
 								A();
 								DateTime rangeStart = aca;
-								DateTime rangeEnd = ((view != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(yy));
+								DateTime rangeEnd = ((view != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(minuteInterval));
 								a(rangeStart, rangeEnd);
 								A();
 							}
@@ -1337,8 +1337,8 @@ namespace Janus.Windows.Schedule
 			if (act && appointments.Contains(appointment))
 			{
 				z();
-				abt = appointment;
-				abt.Selected = true;
+				currentAppointment = appointment;
+				currentAppointment.Selected = true;
 				EnsureVisible(appointment);
 				JNSS jNSS = a(appointment);
 				if (jNSS == null)
@@ -1359,7 +1359,7 @@ namespace Janus.Windows.Schedule
 				}
 				if (jNSS != null)
 				{
-					a(jNSS, abt.Text);
+					a(jNSS, currentAppointment.Text);
 				}
 			}
 		}

@@ -26,9 +26,9 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private void AddEditingAppointment(ScheduleAppointment appointment)
         {
-            if (!abd)
+            if (!dragStarted)
             {
-                if (adk != null)
+                if (listManager != null)
                 {
                     // An occurrence isn't stored in the DataBinding: cancel the edit
                     if (appointment.RecurrenceState == RecurrenceState.Occurrence)
@@ -51,33 +51,33 @@ namespace Janus.Windows.Schedule
                     if (appointment.ajq != null)
                         view = appointment.ajq;
                     else
-                        view = adk.List[appointment.f];
+                        view = listManager.List[appointment.f];
 
                     // BeginEdit and EndEdit are called under the same condition, so an edit opened
                     // here is always closed here.
                     if (!appointment.b() && view is IEditableObject)
                         ((IEditableObject)(view)).BeginEdit();
 
-                    if (adt != null)
-                        adt.SetValue(view, appointment.StartTime);
+                    if (startTimeProperty != null)
+                        startTimeProperty.SetValue(view, appointment.StartTime);
 
-                    if (adu != null)
-                        adu.SetValue(view, appointment.EndTime);
+                    if (endTimeProperty != null)
+                        endTimeProperty.SetValue(view, appointment.EndTime);
 
                     // Start and end are written whenever their descriptors exist, while text,
                     // description and owner are written only to writable properties.
-                    if (adv != null && !adv.IsReadOnly)
-                        adv.SetValue(view, appointment.Text);
+                    if (textProperty != null && !textProperty.IsReadOnly)
+                        textProperty.SetValue(view, appointment.Text);
 
-                    if (adw != null && !adw.IsReadOnly)
-                        adw.SetValue(view, appointment.Description);
+                    if (descriptionProperty != null && !descriptionProperty.IsReadOnly)
+                        descriptionProperty.SetValue(view, appointment.Description);
 
-                    if (ads != null && !ads.IsReadOnly)
+                    if (ownerProperty != null && !ownerProperty.IsReadOnly)
                     {
                         // A null owner isn't written, so the item keeps its previous owner value.
                         object obj = appointment.Owner;
                         if (obj != null)
-                            ads.SetValue(view, obj);
+                            ownerProperty.SetValue(view, obj);
                     }
 
                     if (!appointment.b() && view is IEditableObject)
@@ -120,7 +120,7 @@ namespace Janus.Windows.Schedule
 
                     // Calls End Edit
                     if (!appointment.b())
-                        adk.EndCurrentEdit();
+                        listManager.EndCurrentEdit();
                 }
 
                 // This runs even when adk is null, so acw is always true once this branch ends.
@@ -136,7 +136,7 @@ namespace Janus.Windows.Schedule
         {
             // This is a linear search by list position. The first match wins, and null means no
             // appointment has that position.
-            foreach (ScheduleAppointment appointment in zc)
+            foreach (ScheduleAppointment appointment in allAppointments)
                 if (appointment.f == listPosition)
                     return appointment;
 
@@ -153,7 +153,7 @@ namespace Janus.Windows.Schedule
 
             // Nothing is updated when no appointment has this list position or no start property
             // is bound.
-            if (updateAppointment != null && adt != null)
+            if (updateAppointment != null && startTimeProperty != null)
             {
                 object objStart;
                 object objEnd;
@@ -170,43 +170,43 @@ namespace Janus.Windows.Schedule
                 string subject = updateAppointment.ajm;
                 string description = updateAppointment.ajl;
 
-                objStart = adt.GetValue(adk.List[listPosition]);
+                objStart = startTimeProperty.GetValue(listManager.List[listPosition]);
                 // The start property must hold a DateTime, null or DBNull, because any other type
                 // fails the unboxing cast. The same holds for the end property.
                 if (objStart != null && objStart != DBNull.Value)
                     startTime = (DateTime)objStart;
 
-                if (adu != null)
+                if (endTimeProperty != null)
                 {
-                    objEnd = adu.GetValue(adk.List[listPosition]);
+                    objEnd = endTimeProperty.GetValue(listManager.List[listPosition]);
                     if (objEnd != null && objEnd != DBNull.Value)
                         endTime = (DateTime)objEnd;
                 }
 
-                if (adv != null)
+                if (textProperty != null)
                 {
-                    objSubject = adv.GetValue(adk.List[listPosition]);
+                    objSubject = textProperty.GetValue(listManager.List[listPosition]);
                     if (objSubject != null && objSubject != DBNull.Value)
                         subject = (string)objSubject;
                 }
 
-                if (adw != null)
+                if (descriptionProperty != null)
                 {
-                    objDescription = adw.GetValue(adk.List[listPosition]);
+                    objDescription = descriptionProperty.GetValue(listManager.List[listPosition]);
                     if (objDescription != null && objDescription != DBNull.Value)
                         description = (string)objDescription;
                 }
 
-                if (ads != null)
+                if (ownerProperty != null)
                 {
-                    objOwner = ads.GetValue(adk.List[listPosition]);
+                    objOwner = ownerProperty.GetValue(listManager.List[listPosition]);
                     if (objOwner == DBNull.Value)
                         objOwner = null;
                 }
 
-                if (ady != null)
+                if (settingsProperty != null)
                 {
-                    object property = ady.GetValue(adk.List[listPosition]);
+                    object property = settingsProperty.GetValue(listManager.List[listPosition]);
                     // Only a non-empty string is applied. An empty string, null or another type
                     // leaves the appointment's value as it is.
                     if (property != null && property.GetType() == typeof(string))
@@ -225,9 +225,9 @@ namespace Janus.Windows.Schedule
                     }
                 }
 
-                if (adx != null)
+                if (recurrenceInfoProperty != null)
                 {
-                    object property = adx.GetValue(adk.List[listPosition]);
+                    object property = recurrenceInfoProperty.GetValue(listManager.List[listPosition]);
                     if (property != null && property.GetType() == typeof(string))
                     {
                         string recurrenceSettings = (string)property;
@@ -297,7 +297,7 @@ namespace Janus.Windows.Schedule
 
                 // The appointment is removed from both zb and zc.
                 appointments.a(deleteAppointment);
-                zc.a(deleteAppointment);
+                allAppointments.a(deleteAppointment);
                 afw = true;
 
                 Invalidate();
@@ -348,7 +348,7 @@ namespace Janus.Windows.Schedule
                     if (J().List != acy)
                     {
                         appointments.a();
-                        zc.a();
+                        allAppointments.a();
                         aat = true;
                         X();
                         aat = false;
@@ -359,7 +359,7 @@ namespace Janus.Windows.Schedule
                 {
                     // Clear both collections
                     appointments.a();
-                    zc.a();
+                    allAppointments.a();
 
                     // aat is raised only for the duration of X().
                     aat = true;
@@ -390,7 +390,7 @@ namespace Janus.Windows.Schedule
                 case ListChangedType.ItemAdded:
                     if (acx)
                     {
-                        object addedItem = adk.List[ev.NewIndex];
+                        object addedItem = listManager.List[ev.NewIndex];
                         // A DataRowView still marked IsNew is an uncommitted new row and is not
                         // added yet.
                         if (addedItem is DataRowView)
@@ -414,7 +414,7 @@ namespace Janus.Windows.Schedule
                     if (ev.OldIndex < 0)
                         goto case ListChangedType.ItemAdded;
 
-                    zc.a(ev.OldIndex, ev.NewIndex);
+                    allAppointments.a(ev.OldIndex, ev.NewIndex);
                     break;
 
                 // Resets all
@@ -449,7 +449,7 @@ namespace Janus.Windows.Schedule
 
                 if (value == null)
                     dataSource = null;
-                SetDataConnection(value, ada, false);
+                SetDataConnection(value, dataMember, false);
                 OnDataSourceChanged(EventArgs.Empty);
                 // DataMember is reset to an empty string only after the connection is updated, so
                 // clearing the source also clears the member.
@@ -478,7 +478,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return ada.BindingMember;
+                return dataMember.BindingMember;
             }
             set
             {
@@ -495,14 +495,14 @@ namespace Janus.Windows.Schedule
             if (xx)
             {
                 // we're currently suspended, so just update the fields and exit.
-                ada = newBindingMemberInfo;
+                dataMember = newBindingMemberInfo;
                 dataSource = newDataSource;
 
                 return;
             }
 
             // Without adk nothing is wired yet, so the connection is always set up.
-            if (adk == null)
+            if (listManager == null)
                 force = true;
 
             // When N() is set, the passed source and member aren't stored, and binding goes
@@ -511,7 +511,7 @@ namespace Janus.Windows.Schedule
             if (!N())
             {
                 bool dataSourceChanged = dataSource != newDataSource;
-                bool dataMemberChanged = !ada.Equals(newBindingMemberInfo);
+                bool dataMemberChanged = !dataMember.Equals(newBindingMemberInfo);
 
                     // update the dataSource and bindingMemberInfo 
                 if (force || dataSourceChanged || dataMemberChanged)
@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
                         ((IComponent)dataSource).Disposed -= new EventHandler(DataSource_Disposed);
 
                     dataSource = newDataSource;
-                    ada = newBindingMemberInfo;
+                    dataMember = newBindingMemberInfo;
 
                         // setup the new dataSourceManager
                     if (dataSource is IComponent)
@@ -660,32 +660,32 @@ namespace Janus.Windows.Schedule
             if (ShouldSerializeAlternatingHourBackgroundStyle()) data.AddValue("AlternatingHourBackgroundStyle", ym);
             if (ShouldSerializeAlternatingMonthDaysFormatStyle()) data.AddValue("AlternatingMonthDaysFormatStyle", yl);
             if (ShouldSerializeAlternatingWorkingHourBackgroundStyle()) data.AddValue("AlternatingWorkingHourBackgroundStyle", yu);
-            if (ShouldSerializeAppointmentOutLineColor()) data.AddValue("AppointmentOutLineColor", aex);
+            if (ShouldSerializeAppointmentOutLineColor()) data.AddValue("AppointmentOutLineColor", appointmentOutLineColor);
             if (ShouldSerializeAppointmentsFormatStyle()) data.AddValue("AppointmentsFormatStyle", ys);
             if (ShouldSerializeBackColor()) data.AddValue("BackColor", this.BackColor);
             if (ShouldSerializeBlendColor()) data.AddValue("BlendColor", yg);
-            if (ShouldSerializeDayFont()) data.AddValue("DayFont", aak);
+            if (ShouldSerializeDayFont()) data.AddValue("DayFont", dayFont);
             if (ShouldSerializeFlatBorderColor()) data.AddValue("FlatBorderColor", this.FlatBorderColor);
-            if (ShouldSerializeGridLineColor()) data.AddValue("GridLineColor", aav);
+            if (ShouldSerializeGridLineColor()) data.AddValue("GridLineColor", gridColor);
             if (ShouldSerializeHeadersFormatStyle()) data.AddValue("HeadersFormatStyle", yq);
             if (ShouldSerializeHourBackgroundStyle()) data.AddValue("HourBackgroundStyle", yi);
             if (ShouldSerializeMonthDaysFormatStyle()) data.AddValue("MonthDaysFormatStyle", yk);
-            if (ShouldSerializeMonthFont()) data.AddValue("MonthFont", aaf);
+            if (ShouldSerializeMonthFont()) data.AddValue("MonthFont", monthFont);
             if (ShouldSerializeScrollBarStyle()) data.AddValue("ScrollBarStyle", this.ScrollBarStyle);
             if (ShouldSerializeSelectedFormatStyle()) data.AddValue("SelectedFormatStyle", yn);
             if (ShouldSerializeSelectedInactiveFormatStyle()) data.AddValue("SelectedInactiveFormatStyle", yo);
             if (ShouldSerializeTimeNavigatorFormatStyle()) data.AddValue("TimeNavigatorFormatStyle", yp);
             if (ShouldSerializeWeekDaysBackgroundStyle()) data.AddValue("WeekDaysBackgroundStyle", yj);
-            if (ShouldSerializeWeekFont()) data.AddValue("WeekFont", aaj);
+            if (ShouldSerializeWeekFont()) data.AddValue("WeekFont", weekFont);
             if (ShouldSerializeWorkingHourBackgroundStyle()) data.AddValue("WorkingHourBackgroundStyle", yt);
             if (this.VisualStyle != VisualStyle.Standard) data.AddValue("VisualStyle", this.VisualStyle);
             if (VisualStyleAreas.a()) data.AddValue("VisualStyleAreas", VisualStyleAreas);
-            if (zy != 255) data.AddValue("BackgroundAlpha", zy);
-            if (zv != AlphaMode.Opaque) data.AddValue("BackgroundAlphaMode", zv);
-            if (zw != default(AlphaMode)) data.AddValue("BackColorBlendAlpha", zw);
-            if (zx != default(AlphaMode)) data.AddValue("BlendColorAlpha", zx);
+            if (defaultAlpha != 255) data.AddValue("BackgroundAlpha", defaultAlpha);
+            if (defaultAlphaMode != AlphaMode.Opaque) data.AddValue("BackgroundAlphaMode", defaultAlphaMode);
+            if (defaultBackColorAlphaMode != default(AlphaMode)) data.AddValue("BackColorBlendAlpha", defaultBackColorAlphaMode);
+            if (defaultForeColorAlphaMode != default(AlphaMode)) data.AddValue("BlendColorAlpha", defaultForeColorAlphaMode);
             if (this.BackgroundImage != null) data.AddValue("BackgroundImage", this.BackgroundImage);
-            if (aab != default(ImageDrawMode)) data.AddValue("BackgroundImageDrawMode", aab);
+            if (backgroundImageDrawMode != default(ImageDrawMode)) data.AddValue("BackgroundImageDrawMode", backgroundImageDrawMode);
             if (this.BorderStyle != BorderStyle.SunkenLight3D) data.AddValue("BorderStyle", this.BorderStyle);
             if (afj != ClockStyle.Enhanced) data.AddValue("ClockStyle", afj);
             if (yf != 0f) data.AddValue("FlatBorderAlpha", yf);
@@ -694,7 +694,7 @@ namespace Janus.Windows.Schedule
             if (!showAllDayArea) data.AddValue("ColorDate", showAllDayArea);
             if (this.ThemedAreas != ThemedArea.All) data.AddValue("ThemedAreas", this.ThemedAreas);
             if (this.View != default(ScheduleView)) data.AddValue("View", this.View);
-            if (ShouldSerializeWatermarkImage()) data.AddValue("WatermarkImage", aaa);
+            if (ShouldSerializeWatermarkImage()) data.AddValue("WatermarkImage", watermarkImage);
             // Font is saved only when it differs from Control.DefaultFont.
             if (!Font.Equals(Control.DefaultFont))
                 data.AddValue("Font", this.Font);

@@ -48,17 +48,17 @@ namespace Janus.Windows.Schedule
 				SetLayout(r, PersistenceMode.Full);
 
 				// load the layouts
-				this.adi.Clear();
+				this.layouts.Clear();
 
 				// adi is cleared before reading, so a layout without "ScheduleLayouts" leaves the
 				// collection empty rather than keeping the old layouts.
 				pv = r["ScheduleLayouts"];
 				if (pv != null)
 				{
-					pv.DeserializeObject(this.adi);
+					pv.DeserializeObject(this.layouts);
 				}
 
-				ScheduleLayout layout = this.adi.GetCurrentLayout();
+				ScheduleLayout layout = this.layouts.GetCurrentLayout();
 
 				if (layout != null)
 				{
@@ -104,11 +104,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return abt;
+				return currentAppointment;
 			}
 			set
 			{
-				this.abt = value;
+				this.currentAppointment = value;
 				this.selectedAppointments.Clear();
 				this.UpdateSelectedAppointments();
 
@@ -116,17 +116,17 @@ namespace Janus.Windows.Schedule
                 // selection is cleared, and no scrolling, redraw or edit takes place.
                 if (appointments.Contains(value))
                 {
-                    abt.Selected = true;
-                    this.EnsureVisible(abt);
+                    currentAppointment.Selected = true;
+                    this.EnsureVisible(currentAppointment);
                     this.DrawSchedule(null);
                     // The text edit starts only when act is true and the appointment has a row
                     // bar.
-                    if (act && abt != null)
+                    if (act && currentAppointment != null)
                     {
-                        ScheduleRowBar row = GetRowBarByAppointment(abt);
+                        ScheduleRowBar row = GetRowBarByAppointment(currentAppointment);
                         if (row != null)
                         {
-                            InitAppointmentTextEdit(row, abt.Text);
+                            InitAppointmentTextEdit(row, currentAppointment.Text);
                         }
                     }
                 }
@@ -137,20 +137,20 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adk;
+                return listManager;
             }
             set
             {
                 // Assigning the same manager again does nothing, so it neither reloads nor
                 // attaches the handlers twice.
-                if (adk != value)
+                if (listManager != value)
                 {
                     // The old manager is detached before adk is replaced, because
                     // FreeCurrencyManager removes handlers from whatever adk holds at the time.
                     FreeCurrencyManager();
 
-                    adk = value;
-                    if (adk != null)
+                    listManager = value;
+                    if (listManager != null)
                     {
                         acy = ListManager.List;
                     }
@@ -171,7 +171,7 @@ namespace Janus.Windows.Schedule
 		// Attaches the Schedule to the new CurrencyManager.
 		private void AttachCurrencyManager()
 		{
-			if (adk != null)
+			if (listManager != null)
 			{
 				// When IsBound is true the list must implement IBindingList or this cast throws.
 				// FreeCurrencyManager repeats the same IsBound test, so the handler is removed
@@ -188,7 +188,7 @@ namespace Janus.Windows.Schedule
 		// Detaches the Schedule from the Current CurrencyManager.
 		private void FreeCurrencyManager()
 		{
-			if (adk != null)
+			if (listManager != null)
 			{
 				if (IsBound)
 				{
@@ -213,7 +213,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adl.BindingMember;
+                return ownerMemberInfo.BindingMember;
             }
             set
             {
@@ -228,7 +228,7 @@ namespace Janus.Windows.Schedule
                 // empty path.
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 // Setting an equal mapping again is skipped, so it does not trigger a reload.
-                if (!info.Equals(this.adl))
+                if (!info.Equals(this.ownerMemberInfo))
                 {
                     if (!this.AutoMapFields)
                     {
@@ -241,15 +241,15 @@ namespace Janus.Windows.Schedule
                             DataMember = info.BindingPath;
                         }
 
-                        this.adl = info;
-                        this.aef = adl.BindingField;
+                        this.ownerMemberInfo = info;
+                        this.ownerMemberName = ownerMemberInfo.BindingField;
 
                         LoadAppointments();
                     }
                     else
                     {
-                        this.adl = info;
-                        this.aef = adl.BindingField;
+                        this.ownerMemberInfo = info;
+                        this.ownerMemberName = ownerMemberInfo.BindingField;
                     }
                 }
             }
@@ -269,7 +269,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adm.BindingMember;
+                return recurrenceInfoMemberInfo.BindingMember;
             }
             set
             {
@@ -279,7 +279,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 BindingMemberInfo info = new BindingMemberInfo(value);
-                if (!info.Equals(adm))
+                if (!info.Equals(recurrenceInfoMemberInfo))
                 {
                     // Same rules as OwnerMember: null becomes "", DataMember is taken from the
                     // path if it is empty, and the reload happens only when AutoMapFields is off.
@@ -290,15 +290,15 @@ namespace Janus.Windows.Schedule
                             this.DataMember = info.BindingPath;
                         }
 
-                        this.adm = info;
-                        this.aeg = adm.BindingField;
+                        this.recurrenceInfoMemberInfo = info;
+                        this.recurrenceInfoMemberName = recurrenceInfoMemberInfo.BindingField;
 
                         this.LoadAppointments();
                     }
                     else
                     {
-                        this.adm = info;
-                        this.aeg = adm.BindingField;
+                        this.recurrenceInfoMemberInfo = info;
+                        this.recurrenceInfoMemberName = recurrenceInfoMemberInfo.BindingField;
                     }
                 }
             }
@@ -318,7 +318,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adn.BindingMember;
+                return settingsMemberInfo.BindingMember;
             }
             set
             {
@@ -328,7 +328,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 BindingMemberInfo info = new BindingMemberInfo(value);
-                if (!info.Equals(adn))
+                if (!info.Equals(settingsMemberInfo))
                 {
                     // Same rules as OwnerMember; the field part goes to aeh, which
                     // SettingsMemberField reads when not auto-mapping.
@@ -339,15 +339,15 @@ namespace Janus.Windows.Schedule
                             this.DataMember = info.BindingPath;
                         }
 
-                        this.adn = info;
-                        this.aeh = adn.BindingField;
+                        this.settingsMemberInfo = info;
+                        this.settingsMemberName = settingsMemberInfo.BindingField;
 
                         this.LoadAppointments();
                     }
                     else
                     {
-                        this.adn = info;
-                        this.aeh = adn.BindingField;
+                        this.settingsMemberInfo = info;
+                        this.settingsMemberName = settingsMemberInfo.BindingField;
                     }
                 }
             }
@@ -367,7 +367,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return ado.BindingMember;
+                return startTimeMemberInfo.BindingMember;
             }
             set
             {
@@ -377,7 +377,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 BindingMemberInfo info = new BindingMemberInfo(value);
-                if (!info.Equals(ado))
+                if (!info.Equals(startTimeMemberInfo))
                 {
                     // Same rules as OwnerMember; the field part goes to aeb, which
                     // StartTimeMemberField reads when not auto-mapping.
@@ -388,15 +388,15 @@ namespace Janus.Windows.Schedule
                             this.DataMember = info.BindingPath;
                         }
 
-                        this.ado = info;
-                        this.aeb = ado.BindingField;
+                        this.startTimeMemberInfo = info;
+                        this.startTimeMemberName = startTimeMemberInfo.BindingField;
 
                         this.LoadAppointments();
                     }
                     else
                     {
-                        this.ado = info;
-                        this.aeb = ado.BindingField;
+                        this.startTimeMemberInfo = info;
+                        this.startTimeMemberName = startTimeMemberInfo.BindingField;
                     }
                 }
             }
@@ -416,7 +416,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return adp.BindingMember;
+                return endTimeMemberInfo.BindingMember;
             }
             set
             {
@@ -426,7 +426,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 BindingMemberInfo info = new BindingMemberInfo(value);
-                if (!info.Equals(adp))
+                if (!info.Equals(endTimeMemberInfo))
                 {
                     // Same rules as OwnerMember; the field part goes to aec, which
                     // EndTimeMemberField reads when not auto-mapping.
@@ -437,15 +437,15 @@ namespace Janus.Windows.Schedule
                             this.DataMember = info.BindingPath;
                         }
 
-                        this.adp = info;
-                        this.aec = adp.BindingField;
+                        this.endTimeMemberInfo = info;
+                        this.endTimeMemberName = endTimeMemberInfo.BindingField;
 
                         this.LoadAppointments();
                     }
                     else
                     {
-                        this.adp = info;
-                        this.aec = adp.BindingField;
+                        this.endTimeMemberInfo = info;
+                        this.endTimeMemberName = endTimeMemberInfo.BindingField;
                     }
                 }
             }
@@ -453,7 +453,7 @@ namespace Janus.Windows.Schedule
 
         private void SetDataRowValue(object row, string field, object val)
         {
-            if (this.adk != null)
+            if (this.listManager != null)
             {
                 if (this.aat)
                 {
@@ -469,7 +469,7 @@ namespace Janus.Windows.Schedule
                     val = DBNull.Value;
                 }
 
-                PropertyDescriptorCollection pc = this.adk.GetItemProperties();
+                PropertyDescriptorCollection pc = this.listManager.GetItemProperties();
                 // The lookup ignores case, and a field name with no matching property is silently
                 // ignored, so a misspelled member changes nothing and raises no error.
                 PropertyDescriptor p = pc.Find(field, true);
@@ -499,7 +499,7 @@ namespace Janus.Windows.Schedule
             {
                 if (rk.AppendAppIndex >= 0)
                 {
-                    this.SetDataRowValue(adk.List[rk.AppendAppIndex], field, val);
+                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex], field, val);
                 }
             }
         }
@@ -522,7 +522,7 @@ namespace Janus.Windows.Schedule
             {
                 if (rk.AppendAppIndex >= 0)
                 {
-                    this.SetDataRowValue(adk.List[rk.AppendAppIndex], fields[field].DataMember , val);
+                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex], fields[field].DataMember , val);
                 }
             }
         }
@@ -543,14 +543,14 @@ namespace Janus.Windows.Schedule
             {
                 if (rk.AppendAppIndex >= 0)
                 {
-                    this.SetDataRowValue(adk.List[rk.AppendAppIndex],  field.DataMember , val);
+                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex],  field.DataMember , val);
                 }
             }
         }
 
         private void AssignDataRowValue(object row, string field, object val)
         {
-            if (this.adk == null)
+            if (this.listManager == null)
             {
                 return;
             }
@@ -561,7 +561,7 @@ namespace Janus.Windows.Schedule
             }
 
             object value = (val == null && row is DataRowView) ? DBNull.Value : val;
-            PropertyDescriptor descriptor = this.adk.GetItemProperties().Find(field, true);
+            PropertyDescriptor descriptor = this.listManager.GetItemProperties().Find(field, true);
             if (descriptor != null)
             {
                 descriptor.SetValue(row, value);
@@ -578,7 +578,7 @@ namespace Janus.Windows.Schedule
             object row = rk.DataRow;
             if (row == null && rk.AppendAppIndex >= 0)
             {
-                row = adk.List[rk.AppendAppIndex];
+                row = listManager.List[rk.AppendAppIndex];
             }
 
             if (row != null)
@@ -595,7 +595,7 @@ namespace Janus.Windows.Schedule
             object row = rk.DataRow;
             if (row == null && rk.AppendAppIndex >= 0)
             {
-                row = adk.List[rk.AppendAppIndex];
+                row = listManager.List[rk.AppendAppIndex];
             }
 
             if (row != null)
@@ -612,7 +612,7 @@ namespace Janus.Windows.Schedule
             object row = rk.DataRow;
             if (row == null && rk.AppendAppIndex >= 0)
             {
-                row = adk.List[rk.AppendAppIndex];
+                row = listManager.List[rk.AppendAppIndex];
             }
 
             if (row != null)
@@ -676,9 +676,9 @@ namespace Janus.Windows.Schedule
                 PropertyDescriptor p;
                 object val;
                 
-                if (this.adk != null)
+                if (this.listManager != null)
                 {
-                    pc = this.adk.GetItemProperties();
+                    pc = this.listManager.GetItemProperties();
 
                     if (field.Length > 0)
                     {
@@ -689,7 +689,7 @@ namespace Janus.Windows.Schedule
                             if (rk.DataRow != null)
                                 val = p.GetValue(rk.DataRow);
                             else
-                                val = p.GetValue(adk.List[rk.AppendAppIndex]);
+                                val = p.GetValue(listManager.List[rk.AppendAppIndex]);
 
                             return val;
                         }
@@ -720,7 +720,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.adq.BindingMember;
+				return this.textMemberInfo.BindingMember;
 			}
 			set
 			{
@@ -730,7 +730,7 @@ namespace Janus.Windows.Schedule
 				}
 
 				BindingMemberInfo info = new BindingMemberInfo(value);
-				if (!info.Equals(this.adq))
+				if (!info.Equals(this.textMemberInfo))
 				{
                     // Same rules as OwnerMember; the field part goes to aed, which TextMemberField
                     // reads when not auto-mapping.
@@ -741,16 +741,16 @@ namespace Janus.Windows.Schedule
 							this.DataMember = info.BindingPath;
 						}
 
-						this.adq = info;
-						this.aed = this.adq.BindingField;
+						this.textMemberInfo = info;
+						this.textMemberName = this.textMemberInfo.BindingField;
 
 						this.LoadAppointments();
 					
 					}
 					else
 					{
-						this.adq = info;
-						this.aed = this.adq.BindingField;
+						this.textMemberInfo = info;
+						this.textMemberName = this.textMemberInfo.BindingField;
 					}
 				}
 			}
@@ -769,7 +769,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.adr.BindingMember;
+				return this.descriptionMemberInfo.BindingMember;
 			}
 			set
 			{
@@ -779,7 +779,7 @@ namespace Janus.Windows.Schedule
 				}
 
 				BindingMemberInfo info = new BindingMemberInfo(value);
-				if (!info.Equals(this.adr))
+				if (!info.Equals(this.descriptionMemberInfo))
 				{
                     // Same rules as OwnerMember; the field part goes to aee, which
                     // DescriptionMemberField reads when not auto-mapping.
@@ -790,16 +790,16 @@ namespace Janus.Windows.Schedule
 							this.DataMember = info.BindingPath;
 						}
 
-						this.adr = info;
-						this.aee = this.adr.BindingField;
+						this.descriptionMemberInfo = info;
+						this.descriptionMemberName = this.descriptionMemberInfo.BindingField;
 
 						this.LoadAppointments();
 					
 					}
 					else
 					{
-						this.adr = info;
-						this.aee = this.adr.BindingField;
+						this.descriptionMemberInfo = info;
+						this.descriptionMemberName = this.descriptionMemberInfo.BindingField;
 					}
 				}
 			}
@@ -807,56 +807,56 @@ namespace Janus.Windows.Schedule
 
 		private void BindingFieldsChanged()
 		{
-			if (this.adk != null)
+			if (this.listManager != null)
 			{
 				// Every descriptor is reset first, so a member that is now empty or no longer
 				// found ends up null instead of keeping a stale descriptor. Without a list manager
 				// nothing is reset.
-				this.adu = null;
-				this.ady = null;
-				this.adx = null;
-				this.adt = null;
-				this.adv = null;
-				this.adw = null;
-				this.ads = null;
+				this.endTimeProperty = null;
+				this.settingsProperty = null;
+				this.recurrenceInfoProperty = null;
+				this.startTimeProperty = null;
+				this.textProperty = null;
+				this.descriptionProperty = null;
+				this.ownerProperty = null;
 
-				PropertyDescriptorCollection pc = this.adk.GetItemProperties();
+				PropertyDescriptorCollection pc = this.listManager.GetItemProperties();
 
 				// The names come from the *MemberField properties, so under AutoMapFields they
 				// resolve to the fixed columns of the internal table.
 				if (this.StartTimeMemberField.Length > 0)
 				{
-					this.adt = pc.Find(this.StartTimeMemberField, true);
+					this.startTimeProperty = pc.Find(this.StartTimeMemberField, true);
 				}
 
 				if (this.EndTimeMemberField.Length > 0)
 				{
-					this.adu = pc.Find(this.EndTimeMemberField, true);
+					this.endTimeProperty = pc.Find(this.EndTimeMemberField, true);
 				}
 
 				if (this.TextMemberField.Length > 0)
 				{
-					this.adv = pc.Find(this.TextMemberField, true);
+					this.textProperty = pc.Find(this.TextMemberField, true);
 				}
 
 				if (this.RecurrenceInfoMemberField.Length > 0)
 				{
-					this.adx = pc.Find(this.RecurrenceInfoMemberField, true);
+					this.recurrenceInfoProperty = pc.Find(this.RecurrenceInfoMemberField, true);
 				}
 
 				if (this.SettingsMemberField.Length > 0)
 				{
-					this.ady = pc.Find(this.SettingsMemberField, true);
+					this.settingsProperty = pc.Find(this.SettingsMemberField, true);
 				}
 
 				if (this.DescriptionMemberField.Length > 0)
 				{
-					this.adw = pc.Find(this.DescriptionMemberField, true);
+					this.descriptionProperty = pc.Find(this.DescriptionMemberField, true);
 				}
 
 				if (this.OwnerMemberField.Length > 0)
 				{
-					this.ads = pc.Find(this.OwnerMemberField, true);
+					this.ownerProperty = pc.Find(this.OwnerMemberField, true);
 				}
 			}
 		}
@@ -901,22 +901,22 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.adz;
+				return this.autoMapFields;
 			}
 			set
 			{
-				if (adz != value)
+				if (autoMapFields != value)
 				{
                     // When turning off, the internal table is released while adz is still true.
                     // When turning on, a new table is built only after adz is set.
-                    if (adz)
+                    if (autoMapFields)
 					{
                         ReleaseDataSource();
 					}
 
-                    adz = value;
+                    autoMapFields = value;
 					
-					if (adz)
+					if (autoMapFields)
 					{
 						this.CreateAutoTable();
 					}
@@ -932,9 +932,9 @@ namespace Janus.Windows.Schedule
 		{
 			try
 			{
-				if (this.adk != null)
+				if (this.listManager != null)
 				{
-					PropertyDescriptorCollection pc = this.adk.GetItemProperties();
+					PropertyDescriptorCollection pc = this.listManager.GetItemProperties();
 
 					if (field.DataMember.Length > 0)
 					{
@@ -962,13 +962,13 @@ namespace Janus.Windows.Schedule
 			{
 				// These fixed names must match the column names added in CreateAutoTable; the same
 				// holds for every *MemberField property below.
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleStartTime_$";
 				}
 				else
 				{
-					return this.aeb;
+					return this.startTimeMemberName;
 				}
 			}
 		}
@@ -977,13 +977,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleEndTime_$";
 				}
 				else
 				{
-					return this.aec;
+					return this.endTimeMemberName;
 				}
 			}
 		}
@@ -992,13 +992,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleOwner_$";
 				}
 				else
 				{
-					return this.aef;
+					return this.ownerMemberName;
 				}
 			}
 		}
@@ -1007,13 +1007,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleText_$";
 				}
 				else
 				{
-					return this.aed;
+					return this.textMemberName;
 				}
 			}
 		}
@@ -1022,13 +1022,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleDescription_$";
 				}
 				else
 				{
-					return this.aee;
+					return this.descriptionMemberName;
 				}
 			}
 		}
@@ -1037,13 +1037,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleRecurrenceInfo_$";
 				}
 				else
 				{
-					return this.aeg;
+					return this.recurrenceInfoMemberName;
 				}
 			}
 		}
@@ -1052,13 +1052,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.adz)
+				if (this.autoMapFields)
 				{
 					return "$_ScheduleSettings_$";
 				}
 				else
 				{
-					return this.aeh;
+					return this.settingsMemberName;
 				}
 			}
 		}
@@ -1152,7 +1152,7 @@ namespace Janus.Windows.Schedule
 			{
 				// This is a linear search over zc. For a DataRowView, a match is either the view
 				// itself or its underlying DataRow, so callers may pass either one.
-				foreach (ScheduleAppointment row in this.zc)
+				foreach (ScheduleAppointment row in this.allAppointments)
 				{
 					object obj = row.DataRow;
 					if (obj is DataRowView)
@@ -1267,7 +1267,7 @@ namespace Janus.Windows.Schedule
 
 						// The filter is applied to the appointments only when a list manager
 						// exists, but FilterApplied is raised either way.
-						if (this.adk != null)
+						if (this.listManager != null)
 						{
 							this.ApplyFilter();
 						}

@@ -19,6 +19,37 @@ namespace Janus.Windows.Schedule
 	public partial class Schedule : ScrollableBase, IFormatStyleOwner, IScheduleRenderOwner, IScheduleOwner, IJanusXmlLayoutsSupport, ISupportInitialize, IJanusControl, IJanusFieldOwner, IHourLayoutOwner, ITextBoxOwner
 	{
 		private IContainer components;
+		// State the parts of the class read under other names, declared once here and named by the
+		// properties that give it out.
+		private ScheduleAppointment currentAppointment;
+		private CurrencyManager listManager;
+		private BindingMemberInfo recurrenceInfoMemberInfo;
+		private BindingMemberInfo settingsMemberInfo;
+		private PropertyDescriptor recurrenceInfoProperty;
+		private PropertyDescriptor settingsProperty;
+		private string recurrenceInfoMemberName = string.Empty;
+		private string settingsMemberName = string.Empty;
+		private bool autoMapFields = true;
+		private Font dayViewFont;
+		private Font monthFont;
+		private Font weekFont;
+		private Font dayFont;
+		private ImageDrawMode backgroundImageDrawMode = ImageDrawMode.Stretched;
+		private Color appointmentOutLineColor = SystemColors.WindowFrame;
+		private Pen outLinePen;
+		private AlphaMode defaultAlphaMode = AlphaMode.Opaque;
+		private AlphaMode defaultBackColorAlphaMode;
+		private AlphaMode defaultForeColorAlphaMode;
+		private int defaultAlpha = 255;
+		private bool acceptsTab = true;
+		private bool dayNavigationButtons;
+		private int dayStartHour;
+		private int dayEndHour = 24;
+		private bool continuousScroll = true;
+		private int maxAllDayRows = -1;
+		private string customDateFormat = string.Empty;
+		private int minuteInterval = 30;
+		internal DateRange selectionRange;
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;

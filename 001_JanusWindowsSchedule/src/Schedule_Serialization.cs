@@ -17,30 +17,30 @@ namespace Janus.Windows.Schedule
 			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.yl);
 			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.yu);
 			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas);
-			this.aex = (Color)JanusLayoutReader.GetPropertyValue(reader, "BorderColor", typeof(Color), SystemColors.WindowFrame);
+			this.appointmentOutLineColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BorderColor", typeof(Color), SystemColors.WindowFrame);
 			Layout(reader,"CaptionFormatStyle", this.ys);
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColor", typeof(Color), SystemColors.Window);
 			this.yg = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColorDown", typeof(Color), SystemColors.Window);
-			this.aak = (Font)JanusLayoutReader.GetPropertyValue(reader, "CaptionHeaderFont", typeof(Font), null);
+			this.dayFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "CaptionHeaderFont", typeof(Font), null);
 			this.FlatBorderColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "FlatBorderColor", typeof(Color), SystemColors.ControlDark);
-			this.aav = (Color)JanusLayoutReader.GetPropertyValue(reader, "ForeColor", typeof(Color), Color.Empty);
+			this.gridColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ForeColor", typeof(Color), Color.Empty);
 			Layout(reader,"DayHeaderFormatStyle", this.yq);
 			Layout(reader,"HeaderFormatStyle", this.yi);
 			Layout(reader,"MonthHeaderFormatStyle", this.yk);
-			this.aaf = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthHeaderFont", typeof(Font), null);
+			this.monthFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthHeaderFont", typeof(Font), null);
 			reader.DeserializeObject("ToolTipFormatStyle", this.ToolTipFormatStyle);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yn);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yo);
 			Layout(reader,"ᒽᓒᓖᓎᒷᓊᓟᓒᓐᓊᓝᓘᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yp);
 			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yj);
-			this.aaj = (Font)JanusLayoutReader.GetPropertyValue(reader, "ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
+			this.weekFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
 			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yt);
-			this.zy = (int)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlpha", typeof(int), 255);
-			this.zv = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
-			this.zw = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-			this.zx = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.defaultAlpha = (int)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlpha", typeof(int), 255);
+			this.defaultAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
+			this.defaultBackColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.defaultForeColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
 			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImage", typeof(Image), null);
-			this.aab = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
+			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
 			this.BorderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader, "BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
 			this.afj = (ClockStyle)JanusLayoutReader.GetPropertyValue(reader, "ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
 			this.yf = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
@@ -59,7 +59,7 @@ namespace Janus.Windows.Schedule
 			// The watermark is reset first, so keys missing from "WatermarkImage" end up at their
 			// defaults rather than at the old values.
 			ResetWatermarkImage();
-			reader.DeserializeObject("WatermarkImage", this.aaa);
+			reader.DeserializeObject("WatermarkImage", this.watermarkImage);
 			// Area style change is raised once, after all appearance values are in place.
 			OnAreaStyleChanged(EventArgs.Empty);
 		}
@@ -134,10 +134,10 @@ namespace Janus.Windows.Schedule
 			if (donLoadStoredFilter)
 			{
 				PropertyValue myOwnersvalue = reader["StoredFilters"];
-				this.agt = new ScheduleStoredFilterCollection(this);
+				this.storedFilters = new ScheduleStoredFilterCollection(this);
 				if (myOwnersvalue != null)
 				{
-					reader.DeserializeObject("StoredFilters", this.agt);
+					reader.DeserializeObject("StoredFilters", this.storedFilters);
 				}
 			}
 
@@ -158,7 +158,7 @@ namespace Janus.Windows.Schedule
 					// When no explicit condition was saved, the first stored filter that reports
 					// itself selected becomes the active filter. If none is selected, aej keeps
 					// its previous value.
-					foreach (ScheduleStoredFilter filter in this.agt)
+					foreach (ScheduleStoredFilter filter in this.storedFilters)
 					{
 						if (filter.IsSelected())
 						{
@@ -252,9 +252,9 @@ namespace Janus.Windows.Schedule
 
 		void WriteStoredFilters(JanusLayoutWriter writer)
 		{
-			if (this.agt.Count > 0)
+			if (this.storedFilters.Count > 0)
 			{
-				writer.AddValue("StoredFilters", this.agt);
+				writer.AddValue("StoredFilters", this.storedFilters);
 			}
 		}
 
