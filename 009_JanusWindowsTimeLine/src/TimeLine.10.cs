@@ -135,11 +135,11 @@ namespace Janus.Windows.TimeLine
 				, ClientRectangle.Width , 0 );
 			if ( TimescaleTiers == TimescaleTiers.OneTier )
 			{
-				r.Height = bottomTier.a();
+				r.Height = bottomTier.Height;
 			}
 			else
 			{
-				r.Height = middleTier.a().Bottom;
+				r.Height = middleTier.Bounds.Bottom;
 			}
 
 			if ( r.Contains( x, y ) ) { return true; }
@@ -431,7 +431,7 @@ namespace Janus.Windows.TimeLine
 					selectedRange = value;
 
 					b( FocusZone.BottomTierScale ); 
-					base.Invalidate( BottomTier.a() );
+					base.Invalidate( BottomTier.Bounds );
 				}
 			}
 		}

@@ -745,7 +745,7 @@ namespace Janus.Windows.TimeLine
 			// drawn.
 			if (this.selectedRange.Start != DateTime.MinValue)
 			{
-				if (timescale.b())
+				if (timescale.NewSchedule)
 				{
 					TimeLineFormatStyle formatStyle2 = null;
 					if (!base.ContainsFocus && this.hideSelection != HideSelection.Highlight)
@@ -789,7 +789,7 @@ namespace Janus.Windows.TimeLine
 			{
 				pen = new Pen(SystemColors.ControlDark);
 			}
-			graphics.DrawLine(pen, timescale.a().Left, timescale.a().Bottom, timescale.a().Right - 1, timescale.a().Bottom);
+			graphics.DrawLine(pen, timescale.Bounds.Left, timescale.Bounds.Bottom, timescale.Bounds.Right - 1, timescale.Bounds.Bottom);
 			pen.Dispose();
 			pen = null;
 			f.Dispose();

@@ -314,13 +314,13 @@ namespace Janus.Windows.TimeLine
 							focusedRow = null;
 							break;
 						case FocusZone.BottomTierScale:
-							BottomTier.a(false);
+							BottomTier.Focused = false;
 							break;
 						case FocusZone.MiddleTierScale:
-							MiddleTier.a(false);
+							MiddleTier.Focused = false;
 							break;
 						case FocusZone.TopTierScale:
-							TopTier.a(false);
+							TopTier.Focused = false;
 							break;
 					}
 
@@ -329,13 +329,13 @@ namespace Janus.Windows.TimeLine
 					switch (this.focusZone)
 					{
 						case FocusZone.BottomTierScale:
-							BottomTier.a(true);
+							BottomTier.Focused = true;
 							break;
 						case FocusZone.MiddleTierScale:
-							MiddleTier.a(true);
+							MiddleTier.Focused = true;
 							break;
 						case FocusZone.TopTierScale:
-							TopTier.a(true);
+							TopTier.Focused = true;
 							break;
 					}
 				}

@@ -892,18 +892,18 @@ namespace Janus.Windows.TimeLine
 			{
 				// Hidden tiers get height 0, so the sum passed to base.a counts only visible
 				// tiers.
-				TopTier.a((int)topTier.Font.GetHeight(g) + 14);
+				TopTier.Height = (int)topTier.Font.GetHeight(g) + 14;
 				// topTierCharWidth is measured from the top tier with three tiers and from the middle tier with
 				// two. It is not set here with one tier.
 				topTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), topTier.Font, 0).Width;
 			}
 			else
 			{
-				TopTier.a(0);
+				TopTier.Height = 0;
 			}
 			if (timescaleTiers != TimescaleTiers.OneTier)
 			{
-				MiddleTier.a((int)middleTier.Font.GetHeight(g) + 14);
+				MiddleTier.Height = (int)middleTier.Font.GetHeight(g) + 14;
 				if (this.TimescaleTiers == TimescaleTiers.TwoTiers)
 				{
 					topTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), MiddleTier.Font, 0).Width;
@@ -911,14 +911,14 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				MiddleTier.a(0);
+				MiddleTier.Height = 0;
 			}
 
-			BottomTier.a((int)bottomTier.Font.GetHeight(g) + 14);
+			BottomTier.Height = (int)bottomTier.Font.GetHeight(g) + 14;
 			bottomTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), BottomTier.Font, 0).Width;
 
-			base.a(TopTier.a() +
-				MiddleTier.a() + BottomTier.a());
+			base.a(TopTier.Height +
+				MiddleTier.Height + BottomTier.Height);
 
 			measuresPending = false;
 
@@ -967,7 +967,7 @@ namespace Janus.Windows.TimeLine
 				ProcessFilter();
 				Q();
 
-				BottomTier.b(false);
+				BottomTier.NewSchedule = false;
 			}
 		}
 
@@ -980,25 +980,25 @@ namespace Janus.Windows.TimeLine
 			int left = ClientRectangle.Left;
 			if (timescaleTiers == TimescaleTiers.ThreeTiers)
 			{
-				TopTier.a(new Rectangle(left, top, ClientRectangle.Width, TopTier.a()));
-				top += TopTier.a() + 1;
+				TopTier.Bounds = new Rectangle(left, top, ClientRectangle.Width, TopTier.Height);
+				top += TopTier.Height + 1;
 			}
 			else
 			{
-				TopTier.a(Rectangle.Empty);
+				TopTier.Bounds = Rectangle.Empty;
 			}
 			if (timescaleTiers != TimescaleTiers.OneTier)
 			{
-				MiddleTier.a(new Rectangle(left, top, ClientRectangle.Width, MiddleTier.a()));
+				MiddleTier.Bounds = new Rectangle(left, top, ClientRectangle.Width, MiddleTier.Height);
 				// Tiers are stacked downward with one pixel between them.
-				top += middleTier.a() + 1;
+				top += middleTier.Height + 1;
 			}
 			else
 			{
-				MiddleTier.a(Rectangle.Empty);
+				MiddleTier.Bounds = Rectangle.Empty;
 			}
 			
-			BottomTier.a(new Rectangle(left, top, ClientRectangle.Width, BottomTier.a()));
+			BottomTier.Bounds = new Rectangle(left, top, ClientRectangle.Width, BottomTier.Height);
 			
 		}
 

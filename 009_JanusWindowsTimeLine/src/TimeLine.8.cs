@@ -1402,7 +1402,7 @@ namespace Janus.Windows.TimeLine
 							isFaded = false;
 						}
 					}
-					this.a(e.Graphics, this.TopTier, this.firstDate, this.TopTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
+					this.a(e.Graphics, this.TopTier, this.firstDate, this.TopTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
 				}
 				if (this.TimescaleTiers != TimescaleTiers.NoTier)
 				{
@@ -1413,13 +1413,13 @@ namespace Janus.Windows.TimeLine
 					{
 						isFaded = false;
 					}
-					this.a(e.Graphics, this.MiddleTier, this.firstDate, this.MiddleTier.a(), e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.timescaleTiers == TimescaleTiers.TwoTiers);
+					this.a(e.Graphics, this.MiddleTier, this.firstDate, this.MiddleTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.timescaleTiers == TimescaleTiers.TwoTiers);
 					if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
 					{
-						e.Graphics.DrawLine(SystemPens.ControlLightLight, this.MiddleTier.a().Left, this.MiddleTier.a().Top, this.MiddleTier.a().Right, this.MiddleTier.a().Top);
+						e.Graphics.DrawLine(SystemPens.ControlLightLight, this.MiddleTier.Bounds.Left, this.MiddleTier.Bounds.Top, this.MiddleTier.Bounds.Right, this.MiddleTier.Bounds.Top);
 					}
 				}
-				this.a(e.Graphics, this.firstDate, this.BottomTier.a(), this.columnWidth, this.intervalWidth, e.ClipRectangle, this.BottomTier.b());
+				this.a(e.Graphics, this.firstDate, this.BottomTier.Bounds, this.columnWidth, this.intervalWidth, e.ClipRectangle, this.BottomTier.NewSchedule);
 
 				clientHeaderAreaChecked.Dispose();
 				clientHeaderAreaChecked = null;

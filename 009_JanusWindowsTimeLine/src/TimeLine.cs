@@ -1537,7 +1537,7 @@ namespace Janus.Windows.TimeLine
                 this.selectedRange.End = tEndTime;
                 // Only the region returned by BottomTier.a() is repainted, unlike the bare-arrow
                 // path, which invalidates the whole control.
-                base.Invalidate(this.BottomTier.a());
+                base.Invalidate(this.BottomTier.Bounds);
                 return true;
             }
 

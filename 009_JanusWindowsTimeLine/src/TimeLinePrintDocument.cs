@@ -159,7 +159,7 @@ namespace Janus.Windows.TimeLine
             bool showWeekNumbers;
             if (timeLine.TimescaleTiers == TimescaleTiers.ThreeTiers)
             {
-                tierBounds.Height = timeLine.TopTier.a().Height;
+                tierBounds.Height = timeLine.TopTier.Bounds.Height;
                 showWeekNumbers = timeLine.ShowWeekNumbers;
                 if (showWeekNumbers)
                 {
@@ -175,7 +175,7 @@ namespace Janus.Windows.TimeLine
             }
             if (timeLine.TimescaleTiers != TimescaleTiers.OneTier)
             {
-                tierBounds.Height = timeLine.MiddleTier.a();
+                tierBounds.Height = timeLine.MiddleTier.Height;
                 showWeekNumbers = timeLine.ShowWeekNumbers;
                 if (showWeekNumbers && this.TimeLine.BottomTier.Interval == TimeLineInterval.Week)
                 {
@@ -189,7 +189,7 @@ namespace Janus.Windows.TimeLine
                 }
                 tierBounds.Y += tierBounds.Height;
             }
-            tierBounds.Height = timeLine.BottomTier.a().Height;
+            tierBounds.Height = timeLine.BottomTier.Bounds.Height;
             this.PaintLowerScale(g, pageStartDate, tierBounds, scaleOffset, intervalWidth, bounds, false);
             clip.Dispose();
             clip = null;

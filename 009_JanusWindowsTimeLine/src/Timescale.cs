@@ -250,6 +250,28 @@ namespace Janus.Windows.TimeLine
 			set { this.rectValue = value; }
 		}
 
+		private int heightValue = 0;
+
+		/// <summary>
+		/// The height the TimeLine gives the tier from its font (0 while the tier is not shown).
+		/// </summary>
+		internal int Height
+		{
+			get { return this.heightValue; }
+			set { this.heightValue = value; }
+		}
+
+		private bool focusedValue = false;
+
+		/// <summary>
+		/// Set while the TimeLine's focus zone is this tier's scale.
+		/// </summary>
+		internal bool Focused
+		{
+			get { return this.focusedValue; }
+			set { this.focusedValue = value; }
+		}
+
 		private int startPositionValue = 0;
 
         internal int StartPosition
