@@ -1003,10 +1003,10 @@ namespace Janus.Windows.ButtonBar
 						if( iter.ContainerControl == null )
 							AddContainers( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
-						if( grp.parentControl == null )
+						if( grp.bar == null )
 						{
-							grp.parentControl = this;
-							grp.parentGroup = iter;
+							grp.bar = this;
+							grp.currentGroup = iter;
 						}
 						grp.Visible = false;
 					}
@@ -1046,10 +1046,10 @@ namespace Janus.Windows.ButtonBar
 						if( iter.ContainerControl == null )
 							AddContainers( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
-                        if (grp.parentControl == null)
+                        if (grp.bar == null)
                         {
-                            grp.parentControl = this;
-                            grp.parentGroup = iter;
+                            grp.bar = this;
+                            grp.currentGroup = iter;
                         }
 						grp.Visible = false;
 					}

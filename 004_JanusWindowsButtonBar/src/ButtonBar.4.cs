@@ -61,10 +61,10 @@ namespace Janus.Windows.ButtonBar
 							}
 
 							ButtonBarContainerControl container = group.ContainerControl;
-							if (container.kb == null)
+							if (container.bar == null)
 							{
-								container.kb = this;
-								container.kc = group;
+								container.bar = this;
+								container.currentGroup = group;
 							}
 							container.Visible = false;
 						}
@@ -484,10 +484,10 @@ namespace Janus.Windows.ButtonBar
 								}
 
 								ButtonBarContainerControl container = group.ContainerControl;
-								if (container.kb == null)
+								if (container.bar == null)
 								{
-									container.kb = this;
-									container.kc = group;
+									container.bar = this;
+									container.currentGroup = group;
 								}
 								container.Visible = false;
 							}

@@ -1023,10 +1023,10 @@ namespace Janus.Windows.ButtonBar
 			{
 				ButtonBarContainerControl containerControl = new ButtonBarContainerControl(this, group);
 				group.ContainerControl = containerControl;
-				// kd is off while the initial empty bounds are assigned, then turned back on.
-				containerControl.kd = false;
+				// autoScroll is off while the initial empty bounds are assigned, then turned back on.
+				containerControl.autoScroll = false;
 				containerControl.Bounds = Rectangle.Empty;
-				containerControl.kd = true;
+				containerControl.autoScroll = true;
 				// When the control is sited, the new container control is added to the same
 				// IContainer.
 				if (Container != null)
@@ -1035,10 +1035,10 @@ namespace Janus.Windows.ButtonBar
 				}
 				Controls.Add(containerControl);
 			}
-			else if (group.ContainerControl.kc == null)
+			else if (group.ContainerControl.currentGroup == null)
 			{
-				group.ContainerControl.kc = group;
-				group.ContainerControl.kb = this;
+				group.ContainerControl.currentGroup = group;
+				group.ContainerControl.bar = this;
 			}
 			this.a(true);
 		}

@@ -1080,7 +1080,7 @@ namespace Janus.Windows.ButtonBar
 			bool hasUser32 = false;
 
 			// Despite its name, this holds a(ThemedArea.Items). When true, the frame is painted
-			// through scrollHelper or JNSJ instead of through it.
+			// through scrollHelper or TooltipThemePainter instead of through it.
 			bool onlyHandleOwnerDrawnArea = a(ThemedArea.Items);
 			// An item counts as enabled only if the item, the control and the selected group are
 			// all enabled. A disabled item never gets the selected or focused style.
@@ -1174,7 +1174,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				else
 				{
-					JNSJ.a(grfx, imageRectangle, itemFocused, itemSelected, itemEnabled, jo);
+					TooltipThemePainter.DrawBackground(grfx, imageRectangle, itemFocused, itemSelected, itemEnabled, jo);
 				}
 			}
 
@@ -1197,7 +1197,7 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				alpha = b(item);
-				JNSN.a(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
+				JNSN.DrawImage(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
 			}
 
 			if (drawItemName)

@@ -203,18 +203,18 @@ namespace Janus.Windows.ButtonBar
             if (imageEnabled && drawHot && showToolTips)
             {
                 imageRect.Offset(1, 1);
-                ButtonBarDrawingHelper.DrawImage(graphics, item.Icon, image, imageRect);
+                JNSN.a(graphics, item.Icon, image, imageRect);
             }
             else if (showSmallImages)
             {
                 int imageIndex = this.getIcon(item);
-                ButtonBarDrawingHelper.DrawImage(graphics, item.Icon, image, imageIndex,
+                JNSN.DrawImage(graphics, item.Icon, image, imageIndex,
                     largeButtons, imageEnabled, imageRect,
                     style.BackColor);
             }
             else
             {
-                ButtonBarDrawingHelper.DrawImage(graphics, item.Icon, image, -1,
+                JNSN.DrawImage(graphics, item.Icon, image, -1,
                     null, imageEnabled, imageRect,
                     style.BackColor);
             }

@@ -105,7 +105,7 @@ namespace Janus.Windows.ButtonBar
             // a disposed control.
             if (this.ContainsFocus)
             {
-                ButtonBarDrawingHelper.CleanFocusFlags(this.bar);
+                JNSN.CleanFocusFlags(this.bar);
             }
             if (disposing && components != null)
             {

@@ -1036,7 +1036,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		internal System.Drawing.Brush CreateForeBrush()
 		{
-			return JNSN.a(this.foreColor, this.alpha, this.foreColorAlphaMode);
+			return JNSN.GetBrush(this.foreColor, this.alpha, this.foreColorAlphaMode);
 		}
 
 		/// <summary>
@@ -1176,7 +1176,7 @@ namespace Janus.Windows.ButtonBar
 			get
 			{
 				if (this.foreBrush == null)
-					this.foreBrush = JNSN.a(this.foreColor, this.alpha, this.foreColorAlphaMode);
+					this.foreBrush = JNSN.GetBrush(this.foreColor, this.alpha, this.foreColorAlphaMode);
 				
 				return this.foreBrush;
 			}
@@ -1498,40 +1498,40 @@ namespace Janus.Windows.ButtonBar
 
 		JanusAlphaMode IJanusFormatStyle.BackColorAlphaMode
 		{
-			get { return JNSH.a(BackColorAlphaMode); }
-			set { this.BackColorAlphaMode = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(BackColorAlphaMode); }
+			set { this.BackColorAlphaMode = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusGradientMode IJanusFormatStyle.BackgroundGradientMode
 		{
-			get { return JNSH.a(this.BackgroundGradientMode); }
+			get { return CommonEnumConverter.ToCommon(this.BackgroundGradientMode); }
 			// Writes the field directly, so unlike the public setter it does not repaint the
 			// owner.
-			set { this.backgroundGradientMode = JNSH.a(value); }
+			set { this.backgroundGradientMode = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusTriState IJanusFormatStyle.FontBold
 		{
-			get { return JNSH.a(this.fontBoldState); }
-			set { this.FontBold = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(this.fontBoldState); }
+			set { this.FontBold = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusTriState IJanusFormatStyle.FontItalic
 		{
-			get { return JNSH.a(this.fontItalicState); }
-			set { this.FontItalic = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(this.fontItalicState); }
+			set { this.FontItalic = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusTriState IJanusFormatStyle.FontUnderline
 		{
-			get { return JNSH.a(this.fontUnderlineState); }
-			set { this.FontUnderline = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(this.fontUnderlineState); }
+			set { this.FontUnderline = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusTriState IJanusFormatStyle.FontStrikeout
 		{
-			get { return JNSH.a(this.fontStrikeoutState); }
-			set { this.FontStrikeout = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(this.fontStrikeoutState); }
+			set { this.FontStrikeout = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusBackgroundImageDrawMode IJanusFormatStyle.BackgroundImageDrawMode
@@ -1542,8 +1542,8 @@ namespace Janus.Windows.ButtonBar
 
 		JanusAlphaMode IJanusFormatStyle.ForeColorAlphaMode
 		{
-			get { return JNSH.a(this.foreColorAlphaMode); }
-			set { this.ForeColorAlphaMode = JNSH.a(value); }
+			get { return CommonEnumConverter.ToCommon(this.foreColorAlphaMode); }
+			set { this.ForeColorAlphaMode = CommonEnumConverter.FromCommon(value); }
 		}
 
 		JanusImageHorizontalAlignment IJanusFormatStyle.ImageHorizontalAlign

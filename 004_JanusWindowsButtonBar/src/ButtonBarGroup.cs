@@ -729,8 +729,8 @@ namespace Janus.Windows.ButtonBar
 					// stored but not linked here.
 					if (this.groupCollection != null && this.containerControl != null)
 					{
-						this.containerControl.kb = this.groupCollection.a();
-						this.containerControl.kc = this;
+						this.containerControl.bar = this.groupCollection.a();
+						this.containerControl.currentGroup = this;
 					}
 					this.RefreshIfSelected();
 				}

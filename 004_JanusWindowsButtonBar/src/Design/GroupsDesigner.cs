@@ -600,7 +600,7 @@ namespace Janus.Windows.ButtonBar.Design
 						{
 							keys.Add(tn.Tag);
 						}
-						column.Key = JNSN.GetName(typeof(ButtonBarGroup), "Group", 1, keys);
+						column.Key = DesignHelper.GetTempKey(typeof(ButtonBarGroup), "Group", 1, keys);
 
 						// The label index is the count before adding, which is the new node's
 						// position. For example, with 3 groups the new one is labelled "(3) ...".
@@ -878,7 +878,7 @@ namespace Janus.Windows.ButtonBar.Design
 				// The owner is set before the key is generated, and CopyTreeToItems clears it
 				// again when the item is committed.
 				item.RawOwner = (ButtonBarItemCollection) currNode.Tag;
-				item.Key = JNSN.GetName(typeof(ButtonBarItem), "Item", 1, keys);
+				item.Key = DesignHelper.GetTempKey(typeof(ButtonBarItem), "Item", 1, keys);
 
 				globalNewNode = new TreeNode("(" + currNode.Nodes.Count + ") " + item.Key, 15, 15);
 				globalNewNode.Tag = item;

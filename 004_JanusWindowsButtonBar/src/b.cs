@@ -1,0 +1,10 @@
+// Stands in for the string decoder that the obfuscator of the original build put in the global
+// namespace (called as global::b.a throughout the ButtonBar files). By the
+// project's rules the hidden strings are not decoded: a hands each text on as it is written.
+internal static class b
+{
+    internal static string a(string text)
+    {
+        return text;
+    }
+}
