@@ -1227,12 +1227,12 @@ namespace SqlServerStub
             if (u == "NULL") { p++; return "NULL"; }
             if (u == "CASE") return Case(out type);
             if (u == "EXISTS") { p++; ExpectOp("("); string q = Query(); ExpectOp(")"); type = "bit"; return "EXISTS (" + q + ")"; }
-            if (u == "CAST" || u == "TRY_CAST") { p++; ExpectOp("("); string e = Expr(out string t0); Expect("AS"); type = TypeName(); ExpectOp(")"); return "tsql_conv(" + Lit(type) + ", " + e + ")"; }
+            if (u == "CAST" || u == "TRY_CAST") { p++; ExpectOp("("); string e = Expr(out string t0); Expect("AS"); type = TypeName(); ExpectOp(")"); return "tsql_conv(" + Lit(type) + ", " + e + ", NULL, " + Lit(Resolve(t0) ?? "") + ")"; }
             if (u == "CONVERT" || u == "TRY_CONVERT")
             {
                 p++; ExpectOp("("); type = TypeName(); ExpectOp(","); string e = Expr(out string t0); string style = "NULL";
-                if (AcceptOp(",")) style = Expr(out t0);
-                ExpectOp(")"); return "tsql_conv(" + Lit(type) + ", " + e + ", " + style + ")";
+                if (AcceptOp(",")) style = Expr(out string t1);
+                ExpectOp(")"); return "tsql_conv(" + Lit(type) + ", " + e + ", " + style + ", " + Lit(Resolve(t0) ?? "") + ")";
             }
             if (u == "CURRENT_TIMESTAMP") { p++; type = "datetime"; return "tsql_getdate()"; }
             if (u == "CURRENT_USER" || u == "SYSTEM_USER" || u == "SESSION_USER" || u == "USER") { p++; type = "nvarchar"; return "'dbo'"; }

@@ -218,7 +218,12 @@ namespace SqlServerStub
                     double d = Math.Round(ToDouble(v), scale, MidpointRounding.AwayFromZero);
                     return scale == 0 && Math.Abs(d) < 9e18 ? (object)(long)d : d;
                 }
-                case "datetime": case "smalldatetime": case "datetime2": return Canon(ToDate(v));
+                case "datetime": case "smalldatetime": case "datetime2":
+                {
+                    DateTime d; int st = style == null ? 0 : (int)ToLong(style) % 100;
+                    if (v is string && (st == 3 || st == 4 || st == 5) && DateTime.TryParse((string)v, new CultureInfo("en-GB"), DateTimeStyles.None, out d)) return Canon(d);
+                    return Canon(ToDate(v));
+                }
                 case "date": return Canon(ToDate(v).Date);
                 case "time": return ToDate(v).ToString("HH:mm:ss.fff", Inv);
                 case "uniqueidentifier": return ToGuid(v).ToString().ToUpperInvariant();
