@@ -233,8 +233,21 @@ namespace Package.SimpleDBInstDemo
 			}
 		}
 
+		/// <summary>
+		/// A failed install drops the database only when this run created it; an existing database
+		/// that CREATE DATABASE refused stays as it was.
+		/// </summary>
 		void DeleteDatabaseIfMade()
 		{
+			if (!m_MadeDatabase)
+				return;
+			using (SqlConnection cnn = new SqlConnection(GetConnectionString(false)))
+			using (SqlCommand sqlCommand = new SqlCommand("DROP DATABASE " + QuoteIdentifier(m_DatabaseName), cnn))
+			{
+				cnn.Open();
+				sqlCommand.ExecuteNonQuery();
+			}
+			m_MadeDatabase = false;
 		}
 
 		/// <summary>

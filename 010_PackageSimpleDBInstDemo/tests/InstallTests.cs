@@ -81,12 +81,13 @@ namespace Package.SimpleDBInstDemo.Tests
 		}
 
 		[Fact]
-		public void RefusesToMakeADatabaseThatIsAlreadyThere()
+		public void RefusesToMakeADatabaseThatIsAlreadyThereAndLeavesItAsItWas()
 		{
 			string database = "InstallTwice" + Process.GetCurrentProcess().Id;
 			string output;
 			Assert.Equal(0, RunInstaller(database, out output));
 			Assert.Equal(1, RunInstaller(database, out output));
+			Assert.Contains("ABookFileAs", ColumnsOf(database, "tblAddressBook"));
 		}
 	}
 }
