@@ -1809,7 +1809,7 @@ namespace Janus.Windows.Schedule
 			this.mouseDownPosition = Cursor.Position;
 			this.schedule.c(this.appointment);
 			this.schedule.b(this);
-			this.schedule.abz = this;
+			this.schedule.pressedRenderer = this;
 		}
 
 		// draws time hint.

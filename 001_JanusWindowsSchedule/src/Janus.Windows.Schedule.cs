@@ -1132,7 +1132,7 @@ namespace Janus.Windows.Schedule
 			// afw and zn are set before the repaint and before AppointmentsLoaded, so handlers
 			// already see them set.
 			afw = true;
-			zn = true;
+			appointmentsLayoutDirty = true;
             this.Invalidate();
             OnAppointmentsLoaded(EventArgs.Empty);
 			adh = true;

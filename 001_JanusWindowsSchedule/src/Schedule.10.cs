@@ -255,7 +255,7 @@ namespace Janus.Windows.Schedule
 				
                 this.RaiseRefreshEvent(EventArgs.Empty);
 				
-				this.zn = true;
+				this.appointmentsLayoutDirty = true;
                 this.afv = true;
                 NotifyAppointmentsChanged((ScheduleAppointmentCollection)null, (ScheduleAppointment)null, EditType.None);
 			}
@@ -263,7 +263,7 @@ namespace Janus.Windows.Schedule
 			catch (Exception error)
 			{
                 SetDataSource(null);
-				this.aat = false;
+				this.dataBinding = false;
 				throw error;
 			}
 		}
@@ -304,7 +304,7 @@ namespace Janus.Windows.Schedule
 
 			this.ResolveRecurringExceptions();
 
-			zn = true;
+			appointmentsLayoutDirty = true;
 			this.afv = true;
 			Invalidate();	
 		}
@@ -322,7 +322,7 @@ namespace Janus.Windows.Schedule
 			// ze is used.
 			if (this.IsGroupByMode())
 			{
-				foreach (ScheduleAppointmentOwner owner in this.yz)
+				foreach (ScheduleAppointmentOwner owner in this.visibleOwners)
 				{
 					if (this.dates.Count > 0)
 					{
@@ -426,7 +426,7 @@ namespace Janus.Windows.Schedule
 
 			// Items are cached in aeo and reused across paints. The position counter picks the
 			// slot, and a new item is created only past the end of the cache.
-			if (this.getDayAppArrayPos() >= aeo.Count)
+			if (this.getDayAppArrayPos() >= dayItems.Count)
 				create = true;
 
 			y = GetAppointmentTop(x + 5, y);
@@ -438,7 +438,7 @@ namespace Janus.Windows.Schedule
 			// When the item would not fit above the area's bottom edge, the area is marked instead
 			// and null is returned. The cache position is not advanced, so the slot is reused by
 			// the next call.
-			if (y + aar > ar.rz.Bottom - 1)
+			if (y + rowHeight > ar.rz.Bottom - 1)
 			{
 				try
 				{
@@ -474,12 +474,12 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object.
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, aar, (int)this.Interval, false, view, ar.a(), this);
+				appDrawingArea = new ScheduleItem(app, rowHeight, (int)this.Interval, false, view, ar.a(), this);
 				
 				appDrawingArea.custom_font = otherFont;
 				appDrawingArea.LeftMargin = y;
 
-				aeo.Add(appDrawingArea);
+				dayItems.Add(appDrawingArea);
 
 				// Set appointment state.
 
@@ -488,7 +488,7 @@ namespace Janus.Windows.Schedule
 				else
 					appDrawingArea.a(AppointmentState.Normal);
 
-				appDrawingArea.MouseDownHoverActive = agm;
+				appDrawingArea.MouseDownHoverActive = autoNavigate;
 				// Mark appointment as all-day event if needed.
 				if((int)app.Duration.TotalDays >= 1)
 					appDrawingArea.IsAllDayAppointment = true;
@@ -497,7 +497,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				appDrawingArea = (ScheduleItem)aeo[this.getDayAppArrayPos()];
+				appDrawingArea = (ScheduleItem)dayItems[this.getDayAppArrayPos()];
 
 				// Set appointment state.
 				if (app.Selected)
@@ -513,14 +513,14 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.kg = temp;
 	
 				appDrawingArea.Width = ar.rz.Width;
-				appDrawingArea.kf = aar;
+				appDrawingArea.kf = rowHeight;
 				appDrawingArea.LeftMargin = y;
 				appDrawingArea.c(true); 
 				appDrawingArea.f(true);
 				appDrawingArea.a(ScheduleView.MonthView);
 				appDrawingArea.e(false);
 				appDrawingArea.d(false);
-				appDrawingArea.MouseDownHoverActive = agm;
+				appDrawingArea.MouseDownHoverActive = autoNavigate;
 				appDrawingArea.LeftMarginColor = Color.Empty;
 				appDrawingArea.kz = Color.Empty;
 
@@ -542,14 +542,14 @@ namespace Janus.Windows.Schedule
 		{
 			bool create = false;
 			
-			if (getDayAppArrayPos() >= aeo.Count)
+			if (getDayAppArrayPos() >= dayItems.Count)
 				create = true;
 			
 			if (ar != null) 
 			{
 				if (create) 
 				{
-                    ScheduleItem appDrawingArea = new ScheduleItem(app, aar, (int)interval, false, view, dateOV, this);
+                    ScheduleItem appDrawingArea = new ScheduleItem(app, rowHeight, (int)interval, false, view, dateOV, this);
                     appDrawingArea.custom_font = DayFont;
                     appDrawingArea.n = false;
                     // Offsets are in minutes, computed as slot times yy. For example, locStart 4
@@ -567,11 +567,11 @@ namespace Janus.Windows.Schedule
 					else
 						appDrawingArea.a(AppointmentState.Normal);
 
-					aeo.Add(appDrawingArea);
+					dayItems.Add(appDrawingArea);
 				} 
 				else 
 				{
-					ScheduleItem appDrawingArea = (ScheduleItem)aeo[getDayAppArrayPos()];
+					ScheduleItem appDrawingArea = (ScheduleItem)dayItems[getDayAppArrayPos()];
 					
 					appDrawingArea.custom_font = DayFont;
 					appDrawingArea.a(view);
@@ -581,7 +581,7 @@ namespace Janus.Windows.Schedule
 					appDrawingArea.a(60 / (int)interval);
 					appDrawingArea.kg = dateOV;
 					appDrawingArea.Width = ar.rz.Width;
-					appDrawingArea.kf = aar;
+					appDrawingArea.kf = rowHeight;
 					appDrawingArea.c(true); 
 					appDrawingArea.f(true);
 					appDrawingArea.a(new TimeSpan(0, locStart * minuteInterval, 0));
@@ -620,7 +620,7 @@ namespace Janus.Windows.Schedule
 			
 			// Buttons are created once, added to Controls and reused by index aeq. A null cache
 			// entry returns without advancing aeq.
-			if (this.aeq >= this.aer.Count)
+			if (this.buttonIndex >= this.buttons.Count)
 				create = true;
 			
 			JColorFlatButton newbtn = null;
@@ -629,12 +629,12 @@ namespace Janus.Windows.Schedule
 			if (create)
 			{
 				newbtn = new JColorFlatButton(this, date, val, mode);
-				aer.Add(newbtn);
+				buttons.Add(newbtn);
 				this.Controls.Add(newbtn);
 			}
 			else
 			{
-				newbtn = (JColorFlatButton)aer[aeq];
+				newbtn = (JColorFlatButton)buttons[buttonIndex];
 				if (newbtn !=  null)
 				{
 					newbtn.HiddenAppointmentsDate = date;
@@ -647,7 +647,7 @@ namespace Janus.Windows.Schedule
 			
 			newbtn.Bounds = background;
 			newbtn.BringToFront();	
-			aeq++;
+			buttonIndex++;
 		}		
 
 		/// <summary>
@@ -684,7 +684,7 @@ namespace Janus.Windows.Schedule
 			bool create = false;
 			// The month view keeps its own cache aep and counter aet, separate from the day view
 			// cache.
-			if (this.aet >= this.aep.Count)
+			if (this.monthItemIndex >= this.monthItems.Count)
 			{
 				create = true;
 			}
@@ -692,7 +692,7 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, this.aar, (int)interval,
+				appDrawingArea = new ScheduleItem(app, this.rowHeight, (int)interval,
 												   true, ScheduleView.MonthView, app.StartTime, this);
 				appDrawingArea.custom_font = DayFont;
 
@@ -706,12 +706,12 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.IsAllDayAppointment = true;
 				appDrawingArea.MouseDownHoverActive = true;
 
-				aep.Add(appDrawingArea);
+				monthItems.Add(appDrawingArea);
 
 			}
 			else
 			{
-				appDrawingArea = (ScheduleItem)aep[aet];
+				appDrawingArea = (ScheduleItem)monthItems[monthItemIndex];
 				appDrawingArea.a(AppointmentState.Normal);
 				appDrawingArea.custom_font = DayFont;
 
@@ -725,7 +725,7 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.a(app);
 				appDrawingArea.a(60 / (int)interval);
 				appDrawingArea.kg = app.StartTime;
-				appDrawingArea.kf = aar;
+				appDrawingArea.kf = rowHeight;
 				appDrawingArea.c(true); appDrawingArea.f(true);
 				appDrawingArea.e(false);
 				appDrawingArea.IsAllDayAppointment = true;
@@ -735,7 +735,7 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.MouseDownHoverActive = true;
 			}
 
-			aet++;
+			monthItemIndex++;
 
 			return appDrawingArea;
 		}
@@ -749,13 +749,13 @@ namespace Janus.Windows.Schedule
 			string fontName;
 			fontName = DayFont.FontFamily.Name;
 
-			if(yp.FontUnderline == TriState.True)
+			if(timeNavigatorFormatStyle.FontUnderline == TriState.True)
 				fs |= FontStyle.Underline;
-			if(yp.FontBold == TriState.True)
+			if(timeNavigatorFormatStyle.FontBold == TriState.True)
 				fs |= FontStyle.Bold;
-			if(yp.FontItalic == TriState.True)
+			if(timeNavigatorFormatStyle.FontItalic == TriState.True)
 				fs |= FontStyle.Italic;
-			if(yp.FontStrikeout == TriState.True)
+			if(timeNavigatorFormatStyle.FontStrikeout == TriState.True)
 				fs |= FontStyle.Strikeout;
 
 			FontFamily FamilyFont = new FontFamily(fontName);
@@ -960,7 +960,7 @@ namespace Janus.Windows.Schedule
 			// The brush rectangle starts at the client top and grows by zo, so the gradient is
 			// laid over that extended area instead of rc alone.
 			rc.Y = ClientRectangle.Top;
-			rc.Height += zo;
+			rc.Height += headerHeight;
 			return e.a(rc);
 		}
 

@@ -73,8 +73,8 @@ namespace Janus.Windows.Schedule
 
 			this.a(tmpStart, this.selectionRange.End.Date.AddMinutes(max));
 
-			this.aca = this.selectionRange.Start;
-			this.abn = this.aca;
+			this.selectionStart = this.selectionRange.Start;
+			this.caretDate = this.selectionStart;
 		}
 
 		/// <summary>
@@ -164,7 +164,7 @@ namespace Janus.Windows.Schedule
 			}
 			this.acm = base.k().f();
 			this.currentDate = this.currentDate.AddDays(iday);
-			this.zn = true;
+			this.appointmentsLayoutDirty = true;
 			this.f(null);
 			Invalidate();
 		}
@@ -197,7 +197,7 @@ namespace Janus.Windows.Schedule
 				}
 				this.acm = value;
 				this.currentDate = date;
-				this.zn = true;
+				this.appointmentsLayoutDirty = true;
 				this.f(null);
 				OnScroll(EventArgs.Empty);
 				Invalidate();
@@ -336,7 +336,7 @@ namespace Janus.Windows.Schedule
 					case 7:
 					case 8:
 					case 12:
-						base.j().e(this.acq);
+						base.j().e(this.firstColumn);
 						break;
 					default:
 						if (this.view != ScheduleView.DayView)
@@ -362,9 +362,9 @@ namespace Janus.Windows.Schedule
 				case 7:
 				case 8:
 				case 12:
-					this.acq = base.j().f();
-					if (this.acq < 0)
-						this.acq = 0;
+					this.firstColumn = base.j().f();
+					if (this.firstColumn < 0)
+						this.firstColumn = 0;
 
 					an();
 					OnScroll(EventArgs.Empty);
@@ -417,7 +417,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void AddTimeSpanToAppointments(TimeSpan span, ScheduleAppointmentOwner csa)
 		{
-			this.aba = this.aba.Add(span);
+			this.dragDate = this.dragDate.Add(span);
 			// The loop runs over a copy of aez, so changes made to aez while appointments move do
 			// not break the enumeration.
 			ArrayList arrayList = new ArrayList();
@@ -466,7 +466,7 @@ namespace Janus.Windows.Schedule
 							}
 							if (!csa.a(sa.akc))
 							{
-								zn = true;
+								appointmentsLayoutDirty = true;
 							}
 						}
 						else
@@ -487,7 +487,7 @@ namespace Janus.Windows.Schedule
 					sa.c(true);
 					this.a(sa.ajk, sa, EditType.Change);
 				}
-				this.zn = true;
+				this.appointmentsLayoutDirty = true;
 			}
 		}
 		/// <summary>
@@ -528,7 +528,7 @@ namespace Janus.Windows.Schedule
 					if (this.abc)
 					{
 						this.selectedAppointments.a();
-						foreach (ScheduleAppointment sa in this.abb)
+						foreach (ScheduleAppointment sa in this.draggedAppointments)
 						{
 							sa.a(sa.aiu.StartTime, sa.aiu.EndTime, sa.aiu.Owner);
 							this.appointments.Remove(sa);
@@ -549,9 +549,9 @@ namespace Janus.Windows.Schedule
 						}
 					}
 					// The drag anchor returns to abf.
-					this.aba = this.abf;
+					this.dragDate = this.abf;
 					this.afw = true;
-					this.zn = true;
+					this.appointmentsLayoutDirty = true;
 					Invalidate();
 				}
 			}
@@ -624,18 +624,18 @@ namespace Janus.Windows.Schedule
 			{
 				// Without owners, appointments move only when the day changes. With owners, they
 				// also move when abp's owner differs from the target.
-				if (currentTime.Date != this.aba.Date)
+				if (currentTime.Date != this.dragDate.Date)
 				{
-					TimeSpan span = currentTime.Subtract(this.aba);
+					TimeSpan span = currentTime.Subtract(this.dragDate);
 					this.AddTimeSpanToAppointments(span, cs);
 					Invalidate();
 				}
 			}
 			else
 			{
-				if (currentTime.Date != this.aba.Date || this.draggedAppointment.Owner != cs.Value)
+				if (currentTime.Date != this.dragDate.Date || this.draggedAppointment.Owner != cs.Value)
 				{
-					TimeSpan span = currentTime.Subtract(this.aba);
+					TimeSpan span = currentTime.Subtract(this.dragDate);
 					this.AddTimeSpanToAppointments(span, cs);
 				}
 			}
@@ -671,7 +671,7 @@ namespace Janus.Windows.Schedule
 							// when abp already starts on the hit day and spans 24 hours or more.
 							int dif = 0;
 							int difd = 0;
-							this.aba = sda.a().Date;
+							this.dragDate = sda.a().Date;
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								DateTime start = sa.ajv.Date;
@@ -683,7 +683,7 @@ namespace Janus.Windows.Schedule
 									difd++;
 								DateTime d = date.AddDays(difd);
 								sa.Move(date, d);
-								this.zn = true;
+								this.appointmentsLayoutDirty = true;
 								this.afw = true;
 								Invalidate();
 							}
@@ -700,7 +700,7 @@ namespace Janus.Windows.Schedule
 					{
 						// The owner is looked up at the cursor's x just below zo, so it does not
 						// depend on the cursor's y.
-						ScheduleAppointmentOwner cs = this.c(point.X + ClientRectangle.Left + 1, this.zo + 10);
+						ScheduleAppointmentOwner cs = this.c(point.X + ClientRectangle.Left + 1, this.headerHeight + 10);
 						if (cs != null)
 						{
 							if (this.dragType == DragType.ResizeRight)
@@ -719,7 +719,7 @@ namespace Janus.Windows.Schedule
 								int dif = 0;
 								int difd = 0;
 
-								this.aba = dsa.a().Date;
+								this.dragDate = dsa.a().Date;
 								foreach (ScheduleAppointment sa in this.selectedAppointments)
 								{
 
@@ -734,7 +734,7 @@ namespace Janus.Windows.Schedule
 										difd++;
 									DateTime d = date.AddDays(difd);
 									sa.Move(date, d);
-									this.zn = true;
+									this.appointmentsLayoutDirty = true;
 									this.afw = true;
 									Invalidate();
 								}
@@ -830,7 +830,7 @@ namespace Janus.Windows.Schedule
 				point = PointToClient(point);
 				// Buttons in aeo are tested in control coordinates, and those in aep in acf
 				// coordinates.
-				foreach (ScheduleButton sb in this.aeo)
+				foreach (ScheduleButton sb in this.dayItems)
 				{
 					if (sb.jz.Contains(point.X, point.Y))
 					{
@@ -838,7 +838,7 @@ namespace Janus.Windows.Schedule
 						return;
 					}
 				}
-				foreach (ScheduleButton sb in this.aep)
+				foreach (ScheduleButton sb in this.monthItems)
 				{
 					Point p = this.acf.PointToClient(Cursor.Position);
 					if (sb.jz.Contains(p.X, p.Y))
@@ -917,8 +917,8 @@ namespace Janus.Windows.Schedule
 						{
 							if (sa.ajo.TotalHours < 24)
 								this.EnsureVisible(this.selectionRange.Start);
-							this.agg = sa;
-							this.zn = true;
+							this.editedAppointment = sa;
+							this.appointmentsLayoutDirty = true;
 							this.c(sa);
 							// Layout is redone before a(sa) looks up the appointment's button, and
 							// the typed character becomes its first text.
@@ -972,41 +972,41 @@ namespace Janus.Windows.Schedule
 						// unless acc is empty, has moved more than 5 pixels toward that edge. agi
 						// selects vertical scrolling and agj the forward direction, as
 						// OnScrollTimerTick reads them.
-						if (positionToCheck.Y + this.aar > this.j())
+						if (positionToCheck.Y + this.rowHeight > this.j())
 						{
-							if (this.acc.IsEmpty || positionToCheck.Y - this.acc.Y > 5)
+							if (this.autoScrollAnchor.IsEmpty || positionToCheck.Y - this.autoScrollAnchor.Y > 5)
 							{
-								this.agi = true;
-								this.agj = true;
+								this.autoScrollVertical = true;
+								this.autoScrollForward = true;
 								isNeedToScroll = true;
 							}
 						}
-						else if (positionToCheck.Y - this.aar <= this.zo)
+						else if (positionToCheck.Y - this.rowHeight <= this.headerHeight)
 						{
-							if (this.acc.IsEmpty || this.acc.Y - positionToCheck.Y > 5)
+							if (this.autoScrollAnchor.IsEmpty || this.autoScrollAnchor.Y - positionToCheck.Y > 5)
 							{
-								this.agi = true;
-								this.agj = false;
+								this.autoScrollVertical = true;
+								this.autoScrollForward = false;
 								isNeedToScroll = true;
 							}
 						}
 						else if (this.DayColumns > 0 && this.agx < this.acj.Count)
 						{
-							if (positionToCheck.X - this.aar <= this.ach)
+							if (positionToCheck.X - this.rowHeight <= this.dayAreaLeft)
 							{
-								if (this.acc.IsEmpty || this.acc.X - positionToCheck.X > 5)
+								if (this.autoScrollAnchor.IsEmpty || this.autoScrollAnchor.X - positionToCheck.X > 5)
 								{
-									this.agi = false;
-									this.agj = false;
+									this.autoScrollVertical = false;
+									this.autoScrollForward = false;
 									isNeedToScroll = true;
 								}
 							}
-							else if (positionToCheck.X + this.aar > this.i())
+							else if (positionToCheck.X + this.rowHeight > this.i())
 							{
-								if (this.acc.IsEmpty || positionToCheck.X - this.acc.X > 5)
+								if (this.autoScrollAnchor.IsEmpty || positionToCheck.X - this.autoScrollAnchor.X > 5)
 								{
-									this.agi = false;
-									this.agj = true;
+									this.autoScrollVertical = false;
+									this.autoScrollForward = true;
 									isNeedToScroll = true;
 								}
 							}
@@ -1017,27 +1017,27 @@ namespace Janus.Windows.Schedule
 			if (isNeedToScroll)
 			{
 				// acc is cleared once scrolling starts, and only one timer is ever created.
-				this.acc = Point.Empty;
-				if (this.yw == null)
+				this.autoScrollAnchor = Point.Empty;
+				if (this.autoScrollTimer == null)
 				{
-					this.yw = new Timer();
-					this.yw.Interval = timerInterval;
-					this.yw.Tick += new EventHandler(this.OnScrollTimerTick);
-					this.yw.Enabled = true;
+					this.autoScrollTimer = new Timer();
+					this.autoScrollTimer.Interval = timerInterval;
+					this.autoScrollTimer.Tick += new EventHandler(this.OnScrollTimerTick);
+					this.autoScrollTimer.Enabled = true;
 				}
 				return true;
 			}
 			// When no edge is hit, the direction flags are cleared. If agv is set and the cursor
 			// is outside agw, the drop on agw is undone.
 			this.au();
-			this.agi = false;
-			this.agj = false;
+			this.autoScrollVertical = false;
+			this.autoScrollForward = false;
 			if (this.agv)
 			{
-				if (!this.agw.Bounds.Contains(Cursor.Position))
+				if (!this.ownerDropDown.Bounds.Contains(Cursor.Position))
 				{
-					this.agw.b();
-					this.agw.UnDrop(true);
+					this.ownerDropDown.b();
+					this.ownerDropDown.UnDrop(true);
 				}
 			}
 			return false;
@@ -1055,9 +1055,9 @@ namespace Janus.Windows.Schedule
 				this.aH();
 				return;
 			}
-			if (this.agi)
+			if (this.autoScrollVertical)
 			{
-				if (this.agj)
+				if (this.autoScrollForward)
 				{
 					base.k().d(base.k().f() + 1);
 				}
@@ -1068,7 +1068,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (this.agj)
+				if (this.autoScrollForward)
 				{
 					base.j().d(base.j().f() + 1);
 				}
@@ -1083,13 +1083,13 @@ namespace Janus.Windows.Schedule
 
 		private void UpdateColumnGuides(int i, int j)
 		{
-			Rectangle rect = new Rectangle(this.ach - 4, this.ClientRectangle.Top, this.i() - (this.ach - 4), this.ClientRectangle.Height);
+			Rectangle rect = new Rectangle(this.dayAreaLeft - 4, this.ClientRectangle.Top, this.i() - (this.dayAreaLeft - 4), this.ClientRectangle.Height);
 			if (rect.Contains(i, j))
 			{
-				i -= (this.ach - 4);
+				i -= (this.dayAreaLeft - 4);
 				if (i > 0)
 				{
-					int widthspace = this.i() - (this.ach - 4);
+					int widthspace = this.i() - (this.dayAreaLeft - 4);
 					// Spacing is the width divided by the number of columns that fit at the
 					// cursor's distance, capped at acj.Count. For example, 600 pixels with the
 					// cursor 150 in gives 4 columns spaced 150 apart.
@@ -1114,8 +1114,8 @@ namespace Janus.Windows.Schedule
 			// spacing before the new lines are drawn.
 			if (differenceWidth != this.agk)
 			{
-				int x = this.ach - 4;
-				int y = this.zo + 2;
+				int x = this.dayAreaLeft - 4;
+				int y = this.headerHeight + 2;
 				int width = this.j() - y;
 				System.Drawing.Point StartPoint = System.Drawing.Point.Empty;
 				System.Drawing.Point EndPoint = System.Drawing.Point.Empty;
@@ -1130,7 +1130,7 @@ namespace Janus.Windows.Schedule
 				}
 
 				this.agk = differenceWidth;
-				x = this.ach - 4;
+				x = this.dayAreaLeft - 4;
 				if (this.agk != -1)
 				{
 					while (x < this.i())
@@ -1140,7 +1140,7 @@ namespace Janus.Windows.Schedule
 
 						// No line is drawn at the left edge or within one spacing of the right
 						// edge.
-						if (x > this.ach - 4)
+						if (x > this.dayAreaLeft - 4)
 							if (x <= this.ClientRectangle.Right - this.agk)
 								ControlPaint.DrawReversibleLine(StartPoint, EndPoint, SystemColors.ControlDark);
 						x += this.agk;
@@ -1187,7 +1187,7 @@ namespace Janus.Windows.Schedule
 				DateTime dt = this.a(point);
 				if (!dt.Equals(DateTime.MinValue))
 				{
-					this.aca = dt;
+					this.selectionStart = dt;
 					TimeSpan NewTimeSpan = new TimeSpan(0, this.minuteInterval, 0);
 					if (this.dragType == DragType.ResizeLeft)
 					{
@@ -1247,11 +1247,11 @@ namespace Janus.Windows.Schedule
 						{
 							sii = this.c(point.X, point.Y).Value;
 						}
-						if (dt != this.aba ||
+						if (dt != this.dragDate ||
 							(sii != null && !sii.Equals(this.draggedAppointment.Owner)))
 						{
-							TimeSpan span = dt.Subtract(this.aba);
-							this.aba = this.aba.Add(span);
+							TimeSpan span = dt.Subtract(this.dragDate);
+							this.dragDate = this.dragDate.Add(span);
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								if (this.ag())
@@ -1288,7 +1288,7 @@ namespace Janus.Windows.Schedule
 								}
 							}
 							this.afw = true;
-							this.zn = true;
+							this.appointmentsLayoutDirty = true;
 							Invalidate();
 						}
 					}

@@ -360,10 +360,10 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		protected override void Dispose(bool disposing)
 		{
-			if (abs != null)
+			if (appointmentEditor != null)
 			{
-				abs.Dispose();
-				abs = null;
+				appointmentEditor.Dispose();
+				appointmentEditor = null;
 			}
 			if (yv != null)
 			{
@@ -400,11 +400,11 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		void CreateOwnersArray()
 		{
-			yz = new ArrayList();
+			visibleOwners = new ArrayList();
 			foreach (ScheduleAppointmentOwner o in owners)
 			{
 				if (o.Visible)
-					yz.Add(o);
+					visibleOwners.Add(o);
 			}
 		}
 
@@ -452,10 +452,10 @@ namespace Janus.Windows.Schedule
 						return;
 
 					// The pending abz is released before the date changes.
-					if (abz != null)
+					if (pressedRenderer != null)
 					{
-						abz.Release();
-						abz = null;
+						pressedRenderer.Release();
+						pressedRenderer = null;
 					}
 
 					DateTime oldValue = currentDate;
@@ -488,7 +488,7 @@ namespace Janus.Windows.Schedule
 					if (View != ScheduleView.DayView)
 						UpdateToolTip();
 
-					zn = true;
+					appointmentsLayoutDirty = true;
 					InvalidateSchedule();
 				}
 			}
@@ -546,7 +546,7 @@ namespace Janus.Windows.Schedule
 			dates = new DateCollection(this);
 			if (acf != null)
 				acf.SetCollection(dates);
-			zn = true;
+			appointmentsLayoutDirty = true;
 			InvalidateSchedule();
 		}
 
@@ -709,7 +709,7 @@ namespace Janus.Windows.Schedule
 						return;
 					#region -> Clear the viewable appointment arrays
 					this.Invalidate(true);
-					foreach (UpcomingAppointment ua in aeo)
+					foreach (UpcomingAppointment ua in dayItems)
 					{
 						ua.Bounds = Rectangle.Empty;
 					}
@@ -738,8 +738,8 @@ namespace Janus.Windows.Schedule
 						dt = selectionRange.Start;
 						DateTime startdate = dt.Date;
 
-						aca = startdate;
-						abn = startdate;
+						selectionStart = startdate;
+						caretDate = startdate;
 
 						if (value == ScheduleView.WeekView || value == ScheduleView.MonthView)
 						{
@@ -754,8 +754,8 @@ namespace Janus.Windows.Schedule
 						}
 						else
 						{
-							aca = aca.Add(this.selectionRange.Start.TimeOfDay);
-							abn = aca;
+							selectionStart = selectionStart.Add(this.selectionRange.Start.TimeOfDay);
+							caretDate = selectionStart;
 							// In the day layout the selection covers exactly one interval of yy
 							// minutes.
 							this.SetDateRange(new DateRange(startdate, startdate.AddMinutes(minuteInterval)));
@@ -784,14 +784,14 @@ namespace Janus.Windows.Schedule
 						if (value == ScheduleView.DayView)
 						{
 							dt2 = dt2.Add(workingHourStart);
-							aca = dt2;
-							abn = dt2;
+							selectionStart = dt2;
+							caretDate = dt2;
 							this.SetDateRange(new DateRange(dt2, dt2.AddMinutes(this.minuteInterval)));
 						}
 						else
 						{
-							aca = dt2;
-							abn = dt2;
+							selectionStart = dt2;
+							caretDate = dt2;
 							this.SetDateRange(new DateRange(dt2, this.selectionRange.End));
 						}
 					}
@@ -808,7 +808,7 @@ namespace Janus.Windows.Schedule
 						this.zi = true;
 						value = ScheduleView.DayView;
 						this.view = ScheduleView.WorkWeek;
-						this.zn = true;
+						this.appointmentsLayoutDirty = true;
 						afv = true;
 						view = value;
 						this.UpdateWorkWeek(currentDate);
@@ -821,7 +821,7 @@ namespace Janus.Windows.Schedule
 					#endregion
 					view = value;
 					EventArgs e = new EventArgs();
-					zn = true;
+					appointmentsLayoutDirty = true;
 					CalculateLayout();
 					InvalidateSchedule();
 					if (view != ScheduleView.DayView)
@@ -874,7 +874,7 @@ namespace Janus.Windows.Schedule
 
 			position = duration / minuteInterval;
 
-			int yStartVal = zo;
+			int yStartVal = headerHeight;
 			if (acf != null)
 				yStartVal = acf.Bottom;
 
@@ -886,11 +886,11 @@ namespace Janus.Windows.Schedule
 				for (int i = position; i < position + renderDuration; i++)
 					sa.SetValue(appointment, i);
 
-				appointment.Column = zm.IndexOf(sa);
+				appointment.Column = slotColumns.IndexOf(sa);
 				// Y is the first slot times the row height aar, below the helper control when
 				// there is one, and shifted up by the rows scrolled past.
-				appointment.Y = (position * aar) + yStartVal - (aci.GetTopRow() * aar);
-				appointment.H = renderDuration * aar;
+				appointment.Y = (position * rowHeight) + yStartVal - (aci.GetTopRow() * rowHeight);
+				appointment.H = renderDuration * rowHeight;
 
 				AddViewableAppointment(appointment, startDate, position, renderDuration, ownerRect);
 				return;
@@ -898,17 +898,17 @@ namespace Janus.Windows.Schedule
 
 			int column;
 
-			column = zm.IndexOf(sa);
-			if (column == zm.Count - 1)
+			column = slotColumns.IndexOf(sa);
+			if (column == slotColumns.Count - 1)
 			{
 				ScheduleAppointment[] nextArray = new ScheduleAppointment[sa.Length];
 
-				zm.Add(nextArray);
+				slotColumns.Add(nextArray);
 				DrawViewableAppointments(nextArray, appointment, startDate, ownerRect);
 				return;
 			}
 
-			sa = (ScheduleAppointment[])zm[column + 1];
+			sa = (ScheduleAppointment[])slotColumns[column + 1];
 			DrawViewableAppointments(sa, appointment, startDate, ownerRect);
 		}
 		#endregion
@@ -921,7 +921,7 @@ namespace Janus.Windows.Schedule
 			if (view != ScheduleView.DayView)
 			{
 				ScheduleAppointmentTimeComparer sc = new ScheduleAppointmentTimeComparer();
-				zs.Sort(sc);
+				dayAppointments.Sort(sc);
 			}
 			else
 			{
@@ -948,10 +948,10 @@ namespace Janus.Windows.Schedule
 
 				// zn requests a full rebuild of the active appointment arrays. Otherwise the
 				// current lists are only re-sorted.
-				if (zn)
+				if (appointmentsLayoutDirty)
 				{
 					CleanActiveAppointmentsArray();
-					this.zn = false;
+					this.appointmentsLayoutDirty = false;
 				}
 				else
 				{
@@ -960,7 +960,7 @@ namespace Janus.Windows.Schedule
 
 				try
 				{
-					foreach (UpcomingAppointment ua in aeo)
+					foreach (UpcomingAppointment ua in dayItems)
 					{
 						ua.Bounds = Rectangle.Empty;
 						ua.InvalidateViewableUpcomingAppointments();
@@ -972,15 +972,15 @@ namespace Janus.Windows.Schedule
 				#region -> Actions
 
 				Rectangle BoundingArea = ClientRectangle;
-				BoundingArea.Y += zo;
-				BoundingArea.Height -= zo;
+				BoundingArea.Y += headerHeight;
+				BoundingArea.Height -= headerHeight;
 
 				foreach (DayColumn owner in acj)
 				{
-					zm = new ArrayList();
+					slotColumns = new ArrayList();
 					zl = new ScheduleAppointment[renderDuration];
 
-					zm.Add(zl);
+					slotColumns.Add(zl);
 
 					ArrayList localDisplayArray;
 					// Owner view groups by day and owner. With no CurrentOwner every owner's
@@ -992,7 +992,7 @@ namespace Janus.Windows.Schedule
 						localDisplayArray = ael.GetGroup(owner.Date).GetAppointments();
 					else
 						localDisplayArray = ael.GetGroup(owner.Date, CurrentOwner).GetAppointments();
-					zs = localDisplayArray;
+					dayAppointments = localDisplayArray;
 
 					#region -> Make the appointment ready for drawing
 					foreach (ScheduleAppointment a2 in localDisplayArray)
@@ -1012,7 +1012,7 @@ namespace Janus.Windows.Schedule
 					}
 					#endregion
 					#region HitTest every owner rectangle
-					foreach (UpcomingAppointment ua in aeo)
+					foreach (UpcomingAppointment ua in dayItems)
 					{
 						if (ua.Date != owner.Date || !object.ReferenceEquals(ua.Owner, owner.Owner))
 							continue;
@@ -1024,9 +1024,9 @@ namespace Janus.Windows.Schedule
 						int startCol = s.Column;
 						// Widens the appointment across the columns to its right for as long as
 						// they are free over its slots.
-						for (int i = s.Column + 1; i < zm.Count; i++)
+						for (int i = s.Column + 1; i < slotColumns.Count; i++)
 						{
-							if (CanOccupie((ScheduleAppointment[])zm[i], s, owner.Date) == false)
+							if (CanOccupie((ScheduleAppointment[])slotColumns[i], s, owner.Date) == false)
 								break;
 							else
 								startCol = i;
@@ -1041,7 +1041,7 @@ namespace Janus.Windows.Schedule
 						// 10. With a canvas 195 wide and 2 columns, each column is 100 px. An
 						// appointment in column 1 spanning one column then starts at left - 5 +
 						// 100 and is 95 wide, leaving a 5 px gap.
-						int pixelsPerOwner = (minutesPerOwner / zm.Count);
+						int pixelsPerOwner = (minutesPerOwner / slotColumns.Count);
 						if (pixelsPerOwner < 10)
 						{
 							if (startCol > (minutesPerOwner / 10))
@@ -1055,7 +1055,7 @@ namespace Janus.Windows.Schedule
 						Rectangle rect = new Rectangle(columnCount, s.Y, minutesPerOwner, s.H);
 						// AppointmentIsTop is false when the appointment begins above the header
 						// edge, that is, when its top is cut off.
-						if (s.Y < zo + ClientRectangle.Top)
+						if (s.Y < headerHeight + ClientRectangle.Top)
 							ua.AppointmentIsTop = false;
 						else
 							ua.AppointmentIsTop = true;
@@ -1077,12 +1077,12 @@ namespace Janus.Windows.Schedule
 							{
 								hasBottomHidden = true;
 							}
-							else if (s.Y + s.H <= zo + 5 + ClientRectangle.Top)
+							else if (s.Y + s.H <= headerHeight + 5 + ClientRectangle.Top)
 							{
 								hasTopHidden = true;
 							}
 						}
-						owner.SetDisplayDepth(zm.Count);
+						owner.SetDisplayDepth(slotColumns.Count);
 					}
 					#endregion
 				}
@@ -1091,24 +1091,24 @@ namespace Janus.Windows.Schedule
 				{
 					// The top arrow uses direction 1 and the bottom arrow -1, both 24 px in from
 					// ach.
-					this.DrawArrows(dates[0], 1, new Rectangle(ach - 24, zo + 2, 20, 8), HiddenAppointmentMode.Manual);
+					this.DrawArrows(dates[0], 1, new Rectangle(dayAreaLeft - 24, headerHeight + 2, 20, 8), HiddenAppointmentMode.Manual);
 				}
 
 				if (hasBottomHidden)
 				{
-					this.DrawArrows(dates[0], -1, new Rectangle(ach - 24, GetViewHeight() - 9, 20, 8), HiddenAppointmentMode.Manual);
+					this.DrawArrows(dates[0], -1, new Rectangle(dayAreaLeft - 24, GetViewHeight() - 9, 20, 8), HiddenAppointmentMode.Manual);
 				}
 
 				DrawLines();
 				DrawAllAppointmentsCount(0);
 				BuildTimeRangeList();
-				aeq = 0;
+				buttonIndex = 0;
 
-				foreach (UpcomingAppointment ua in aeo)
+				foreach (UpcomingAppointment ua in dayItems)
 				{
 					// Bounds left of ach - 6 are cleared. Those crossing the bottom are clipped,
 					// and AppointmentIsBottom is cleared to mark the cut.
-					if (ua.Bounds.Left > ach - 6)
+					if (ua.Bounds.Left > dayAreaLeft - 6)
 					{
 						ua.AppointmentInvalidated();
 						if (ua.Bounds.Bottom > BoundingArea.Bottom)
@@ -1133,7 +1133,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 				// The column arrays are needed only during this pass.
-				zm = null;
+				slotColumns = null;
 
 				if (acf != null)
 					acf.BringToFront();
@@ -1159,7 +1159,7 @@ namespace Janus.Windows.Schedule
 					this.DrawArrows(owner.Date, -1, new Rectangle(owner.canvas.Right - 21, owner.canvas.Bottom - 9, 20, 8), hiddenAppointmentMode);
 			}
 			BuildTimeRangeList();
-			aeq = 0;
+			buttonIndex = 0;
 		}
 		#endregion
 
@@ -1173,11 +1173,11 @@ namespace Janus.Windows.Schedule
 		{
 			// Steps down one row plus 4 px at a time until the point no longer falls inside any
 			// appointment in aep.
-			foreach (UpcomingAppointment item in aep)
+			foreach (UpcomingAppointment item in monthItems)
 			{
 				if (item.Bounds.Contains(x, y))
 				{
-					y += (aar + 4);
+					y += (rowHeight + 4);
 					return this.AutoResizeTimeLine(x, y);
 				}
 			}
@@ -1191,7 +1191,7 @@ namespace Janus.Windows.Schedule
 			int LeftLimit = 0;
 			// Starts acq day widths left of ach and grows by one day width for every column
 			// passed, so it tracks the x of the current column.
-			int totalHeaderWidth = ach - acq * dayWidth;
+			int totalHeaderWidth = dayAreaLeft - firstColumn * dayWidth;
 
 			ScheduleAppointment appointment = appointmentBounds.Appointment;
 			DateTime appEnd = appointment.EndTime;
@@ -1344,11 +1344,11 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private int GetNewY(int x, int y)
 		{
-			foreach (UpcomingAppointment item in aeo)
+			foreach (UpcomingAppointment item in dayItems)
 			{
 				if (item.Bounds.Contains(x, y + 1))
 				{
-					y += (aar + 4);
+					y += (rowHeight + 4);
 					return this.GetNewY(x, y);
 				}
 			}

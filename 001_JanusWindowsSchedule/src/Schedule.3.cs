@@ -20,7 +20,7 @@ namespace Janus.Windows.Schedule
            	acf._useCustomPosition = false;
            // Every element loses its selection and layout first, so elements not arranged below
            // stay hidden.
-           foreach(AppointmentElement app in aep)
+           foreach(AppointmentElement app in monthItems)
            {
            	app._selected = false;
            	app.layoutRect = Rectangle.Empty;
@@ -30,17 +30,17 @@ namespace Janus.Windows.Schedule
            // With the all-day area hidden, zt is left empty and nothing is arranged.
            if(!ShowAllDayArea)
            {
-           	if(zt == null)
-           		zt = new ArrayList();
+           	if(allDayAppointments == null)
+           		allDayAppointments = new ArrayList();
             else
-           		zt.Clear();
+           		allDayAppointments.Clear();
            	return false;
            }
            
            AppointmentElement eapp = null;
            
            
-           if(zn)
+           if(appointmentsLayoutDirty)
            {           	
            	// The range runs from the start of the first item to the start of the last item in
            	// acj.
@@ -48,17 +48,17 @@ namespace Janus.Windows.Schedule
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
            	// passes afi.
            	if(!IsResourceAware && CurrentOwner != null)
-           		zt = appointments.Find(range, false, afi);
+           		allDayAppointments = appointments.Find(range, false, afi);
            	else
-           		zt = appointments.Find(range, false);
+           		allDayAppointments = appointments.Find(range, false);
            }
            else
            {
            	AppointmentComparer comparer = new AppointmentComparer();
-           	zt.Sort(comparer);
+           	allDayAppointments.Sort(comparer);
            }
 
-           foreach(ScheduleAppointment app in zt)
+           foreach(ScheduleAppointment app in allDayAppointments)
            {
            	// Only appointments lasting 24 hours or more are placed in the all-day area.
            	if(app.Duration.TotalHours >= 24)
@@ -69,7 +69,7 @@ namespace Janus.Windows.Schedule
 	           		Arrange(eapp);
 	           		// Appointments whose left edge lies before ach or past the client area are
 	           		// hidden.
-	           		if(eapp.layoutRect.Left < ach || eapp.layoutRect.Left > ClientRectangle.Right)
+	           		if(eapp.layoutRect.Left < dayAreaLeft || eapp.layoutRect.Left > ClientRectangle.Right)
            				eapp.layoutRect = Rectangle.Empty;
 	           		
            			if(acf != null)	           		
@@ -78,16 +78,16 @@ namespace Janus.Windows.Schedule
            	}
            }
            AssignAppointmentRows();
-           aet = 0;
+           monthItemIndex = 0;
            // The 2 pixels add a margin below the all-day rows. zo only grows here and never
            // shrinks.
            int auxArea = AreaForAllDayAppointments + 2;
-           if(zo < auxArea)
+           if(headerHeight < auxArea)
            {
-           	zo = auxArea;
+           	headerHeight = auxArea;
            	if(acf != null)
            	{
-           		acf.Height = zo;
+           		acf.Height = headerHeight;
            		UpdateLayout(g);
            		return true;
            	}
@@ -505,7 +505,7 @@ namespace Janus.Windows.Schedule
 	                if(zi)
 	                {
 		                SetDate(currentDate);
-		                zn = true;
+		                appointmentsLayoutDirty = true;
 		            }
 		            UpdateLayout();
 	            }
@@ -522,19 +522,19 @@ namespace Janus.Windows.Schedule
             FilterCondition = null;
             storedFilters.Clear();
             
-            yi.Reset();
-            ym.Reset();
-            yu.Reset();
-            yt.Reset();
-            yn.Reset();
-            yo.Reset();
-            yr.Reset();
-            ys.Reset();
-            yp.Reset();
-            yq.Reset();
-            yj.Reset();
-            yk.Reset();
-            yl.Reset();
+            hourBackgroundStyle.Reset();
+            alternatingHourBackgroundStyle.Reset();
+            alternatingWorkingHourBackgroundStyle.Reset();
+            workingHourBackgroundStyle.Reset();
+            selectedFormatStyle.Reset();
+            selectedInactiveFormatStyle.Reset();
+            allDayAreaBackgroundStyle.Reset();
+            appointmentsFormatStyle.Reset();
+            timeNavigatorFormatStyle.Reset();
+            headersFormatStyle.Reset();
+            weekDaysBackgroundStyle.Reset();
+            monthDaysFormatStyle.Reset();
+            alternatingMonthDaysFormatStyle.Reset();
             UpdateLayout();
         }
         
@@ -746,11 +746,11 @@ namespace Janus.Windows.Schedule
                     this.showAllDayArea = value;
                 	
                     // zo is reset so UpdateFonts recomputes the header height for the new setting.
-                    zo = 0;
+                    headerHeight = 0;
 
                     if(view == ScheduleView.DayView)
                     {
-                        zn = true;
+                        appointmentsLayoutDirty = true;
                         UpdateLayout();
                     }
                 }
@@ -912,7 +912,7 @@ namespace Janus.Windows.Schedule
                 this.aas = il.ImageSize.Height + 5;
             }            
             
-            this.aar = this.aas;
+            this.rowHeight = this.aas;
 
             if(this.view == ScheduleView.DayView)
             {
@@ -920,27 +920,27 @@ namespace Janus.Windows.Schedule
                 // zo is only computed while it is 0; the ShowAllDayArea setter resets it to 0.
                 // Without the all-day area it is one row; with it, it is two rows plus 2.
                 // Resource-aware display with agn adds one more row.
-                if(this.zo == 0)
+                if(this.headerHeight == 0)
                 {
                     if(!this.showAllDayArea)
                     {
-                        this.zo = this.aas;
+                        this.headerHeight = this.aas;
                         if(IsResourceAware && agn)
-                        	this.zo += this.aas;                        
+                        	this.headerHeight += this.aas;                        
                     }
                     else
                     {
-                        this.zo = this.aar * 2 + 2;
+                        this.headerHeight = this.rowHeight * 2 + 2;
                         if(IsResourceAware && agn)
-                        	this.zo+=this.aar;                        
+                        	this.headerHeight+=this.rowHeight;                        
                     }                    
                 }
 
                 // Rows are stretched to fill the client height below zo. For example, with aar 21,
                 // afx 2 and a 24-hour range there are 48 groups, so 1200 free pixels give an aar
                 // of 1200 / 48 = 25.
-                if ((this.aar * visibleGroupsCount) < ClientRectangle.Height - zo)
-                    this.aar = (ClientRectangle.Height - zo)/visibleGroupsCount;
+                if ((this.rowHeight * visibleGroupsCount) < ClientRectangle.Height - headerHeight)
+                    this.rowHeight = (ClientRectangle.Height - headerHeight)/visibleGroupsCount;
             }            
         }
         
@@ -962,7 +962,7 @@ namespace Janus.Windows.Schedule
                 // This is the row index from the visible start hour in yy-minute slots. For
                 // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
-                int vcount = (ClientRectangle.Height - zo)/aar;
+                int vcount = (ClientRectangle.Height - headerHeight)/rowHeight;
                 if(aci != null)
                 {
                     int last = aci.Value + vcount;
@@ -984,7 +984,7 @@ namespace Janus.Windows.Schedule
 
                     // The control scrolls horizontally only when the element lies outside the agx
                     // columns starting at acq.
-                    if(element != null && (element.Index < acq || element.Index > acq + agx - 1))
+                    if(element != null && (element.Index < firstColumn || element.Index > firstColumn + agx - 1))
                     {                        
                         HBar.Value = element.Index;
                     }
@@ -1018,13 +1018,13 @@ namespace Janus.Windows.Schedule
             if (!dates.Contains(date.Date))
             {
                 Date = date;
-                zn = true;
+                appointmentsLayoutDirty = true;
             }
             
             if(view == ScheduleView.DayView)
             {
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
-                int vcount = (ClientRectangle.Height - zo)/aar;                               
+                int vcount = (ClientRectangle.Height - headerHeight)/rowHeight;                               
                 if(aci != null)
                 {
                     int last = aci.Value + vcount;
@@ -1062,15 +1062,15 @@ namespace Janus.Windows.Schedule
               }
               
               // A resize that ends where it started raises no event and writes nothing back.
-              if(draggedAppointment.StartTime != aax || draggedAppointment.EndTime != aay)
+              if(draggedAppointment.StartTime != dragStartTime || draggedAppointment.EndTime != dragEndTime)
               {
                   DateTime newStart = draggedAppointment.InternalStartTime;
                   DateTime newEnd = draggedAppointment.InternalEndTime;
                   // The original times are restored before AppointmentChanging is raised, so
                   // handlers see the old values on the appointment and the new value only as
                   // ProposedValue.
-                  draggedAppointment.InternalStartTime = aax;
-                  draggedAppointment.InternalEndTime = aay;
+                  draggedAppointment.InternalStartTime = dragStartTime;
+                  draggedAppointment.InternalEndTime = dragEndTime;
                   draggedAppointment.InternalDuration = aaz;
                   bool cancel = false;
                   if(type == AppointmentChange.StartTime)
@@ -1094,7 +1094,7 @@ namespace Janus.Windows.Schedule
                   if (cancel)
                   {
                       SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
-                      zn = true;                      
+                      appointmentsLayoutDirty = true;                      
                       UpdateLayout();
                   }
                   else
@@ -1103,7 +1103,7 @@ namespace Janus.Windows.Schedule
                       // because the other side keeps the value read before the restore.
                       draggedAppointment.InternalStartTime = newStart;
                       draggedAppointment.InternalEndTime = newEnd;                      
-                      zn = true;                      
+                      appointmentsLayoutDirty = true;                      
                       SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
                       UpdateAppointment(draggedAppointment , type);
                   }
@@ -1124,7 +1124,7 @@ namespace Janus.Windows.Schedule
                     // abi is false while the appointments are removed from zb and zc, and true
                     // again while they are re-added to zb only.
                     abi = false;
-                    foreach(ScheduleAppointment app in this.abb)
+                    foreach(ScheduleAppointment app in this.draggedAppointments)
                     {
                         appointments.Remove(app);
                         allAppointments.Remove(app);
@@ -1132,13 +1132,13 @@ namespace Janus.Windows.Schedule
                     
                     abi = true;
                     
-                    foreach(ScheduleAppointment app in this.abb)
+                    foreach(ScheduleAppointment app in this.draggedAppointments)
                     {
                         appointments.Add(app);
                     }                
                 }
-                else if(abb != null)
-                    foreach(ScheduleAppointment app in abb)
+                else if(draggedAppointments != null)
+                    foreach(ScheduleAppointment app in draggedAppointments)
                         app.UpdateOldRecords();
 
                 if(IsResourceAware)
@@ -1151,7 +1151,7 @@ namespace Janus.Windows.Schedule
                         {
                             foreach(ScheduleAppointment app in ss)
                             {
-                                zn = true;
+                                appointmentsLayoutDirty = true;
                                 SetAppointmentData(app.ParentItem, app, EditType.Change);
                             }
                         }
@@ -1164,10 +1164,10 @@ namespace Janus.Windows.Schedule
                 // appointment to its pre-drag time with its duration kept. MoveSelected then
                 // applies the move once. For example, with aax at 9:00 and a drop at 11:00, durat
                 // is -2h here and +2h at MoveSelected.
-                if (draggedAppointment.StartTime != aax)
+                if (draggedAppointment.StartTime != dragStartTime)
                 {
                     DateTime st = draggedAppointment.InternalStartTime;
-                    TimeSpan durat = this.aax.Subtract(draggedAppointment.InternalStartTime);
+                    TimeSpan durat = this.dragStartTime.Subtract(draggedAppointment.InternalStartTime);
                     // The owner is read before the loop below reassigns InternalOwner on the
                     // selection.
                     ScheduleAppointmentOwner owner = GetOwner(draggedAppointment.Owner);
@@ -1187,7 +1187,7 @@ namespace Janus.Windows.Schedule
 
                     // This is the opposite offset to the one above (st - aax), so the net move
                     // equals the drag distance.
-                    durat = st.Subtract(this.aax);
+                    durat = st.Subtract(this.dragStartTime);
 
                     // In DayView the move targets the dragged appointment's owner; in other views
                     // it targets CurrentOwner.
@@ -1219,7 +1219,7 @@ namespace Janus.Windows.Schedule
                                 app.Owner = obj;
                                 if (abh.Contains(app.Owner))
                                 {
-                                    zn = true;
+                                    appointmentsLayoutDirty = true;
                                     SetAppointmentData(app.ParentItem, app, EditType.Change);
                                 }
                             }
@@ -1227,7 +1227,7 @@ namespace Janus.Windows.Schedule
                         else
                         {
                             // A cancelled drop writes the stored data back.
-                            zn = true;
+                            appointmentsLayoutDirty = true;
                             SetAppointmentData(app.ParentItem, app, EditType.Change);                                
                         }
                     }                    

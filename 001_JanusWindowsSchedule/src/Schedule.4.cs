@@ -28,42 +28,42 @@ namespace Janus.Windows.Schedule
             switch (change)
             {
                 case AppointmentChange.EndTime:
-                    if (this.endTimeProperty != null && this.aat)
+                    if (this.endTimeProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.StartTime:
-                    if (this.startTimeProperty != null && this.aat)
+                    if (this.startTimeProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Owner:
-                    if (this.ownerProperty != null && this.aat)
+                    if (this.ownerProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Text:
-                    if (this.textProperty != null && this.aat)
+                    if (this.textProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.RecurrencePattern:
-                    if (this.recurrenceInfoProperty != null && this.aat)
+                    if (this.recurrenceInfoProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Description:
-                    if (this.descriptionProperty != null && this.aat)
+                    if (this.descriptionProperty != null && this.dataBinding)
                     {
                         throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
                     }
@@ -87,7 +87,7 @@ namespace Janus.Windows.Schedule
 
         private ScheduleAppointmentOwner GetOwnerInternal(object value)
         {
-            foreach (ScheduleAppointmentOwner owner in yz)
+            foreach (ScheduleAppointmentOwner owner in visibleOwners)
                 if (owner.ReferencesValueOrOrganizer(value))
                     return owner;
             return null;
@@ -209,7 +209,7 @@ namespace Janus.Windows.Schedule
             // Returns true only when abp.startDate equals aax and at least one listed day is
             // missing from zf. An empty list gives false, and every item must be a DateTime or the
             // cast throws.
-            if (this.draggedAppointment.startDate == this.aax)
+            if (this.draggedAppointment.startDate == this.dragStartTime)
                 foreach (DateTime day in appointments)
                     if (!this.dates.Contains(day))
                         return true;
@@ -313,15 +313,15 @@ namespace Janus.Windows.Schedule
                     DateTime now;
                     if (keyData == Keys.Up || keyData == Keys.Down)
                     {
-                        now = this.aca.Date;
+                        now = this.selectionStart.Date;
                         DateTime day = now;
-                        now = this.aca.Add(delta);
+                        now = this.selectionStart.Add(delta);
                         // Up and Down never cross midnight or leave the DayStartHour to DayEndHour
                         // band. For example, with yy 30 and DayStartHour 8, pressing Up at 08:00
                         // gives 07:30; 7.5 is below 8, so nothing moves.
                         if (day == now.Date)
                         {
-                            start = this.aca.Add(delta);
+                            start = this.selectionStart.Add(delta);
                             end = start.AddMinutes(this.minuteInterval);
                             if (start.TimeOfDay.TotalHours >= this.DayEndHour || start.TimeOfDay.TotalHours < this.DayStartHour)
                             {
@@ -335,7 +335,7 @@ namespace Janus.Windows.Schedule
                     }
                     else
                     {
-                        start = this.aca.Add(delta);
+                        start = this.selectionStart.Add(delta);
                         end = start.AddMinutes(this.minuteInterval);
 
                         if (keyData == Keys.Left)
@@ -379,7 +379,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    start = this.aca.Add(delta);
+                    start = this.selectionStart.Add(delta);
                     // Outside the single-day view, a selection is always one whole day long.
                     end = start.AddDays(1);               
                 }
@@ -397,8 +397,8 @@ namespace Janus.Windows.Schedule
 
                 // abn must hold the new start before HandleMenu runs, because HandleMenu compares
                 // it with DateRange to decide whether to scroll.
-                this.aca = start;
-                this.abn = start;
+                this.selectionStart = start;
+                this.caretDate = start;
 
                 this.InitializeAppointmentEditing(new DateRange(start, end));
                 this.HandleMenu(keyData);
@@ -418,7 +418,7 @@ namespace Janus.Windows.Schedule
                     case Keys.Up:
                     case Keys.Shift | Keys.Left:
                     case Keys.Shift | Keys.Up:
-                        if (this.abn.Date < this.DateRange.Start.Date)
+                        if (this.caretDate.Date < this.DateRange.Start.Date)
                         {
                             this.EnsureVisible(acm - 1);
                             this.GetVerticalScroll().SetCoordinate(this.acm);
@@ -428,7 +428,7 @@ namespace Janus.Windows.Schedule
                     case Keys.Down:
                     case Keys.Shift | Keys.Right:
                     case Keys.Shift | Keys.Down:
-                        if (this.abn > this.DateRange.End)
+                        if (this.caretDate > this.DateRange.End)
                         {
                             this.EnsureVisible(acm + 1);
                             this.GetVerticalScroll().SetCoordinate(this.acm);
@@ -471,7 +471,7 @@ namespace Janus.Windows.Schedule
                     int offsetIndex = 1;
 
                     if (IsGroupingOrganizerMode())
-                        offsetIndex = 1 * yz.Count;
+                        offsetIndex = 1 * visibleOwners.Count;
 
                     int dayColumnWithAppointment = 0;
                     bool found = false;
@@ -490,13 +490,13 @@ namespace Janus.Windows.Schedule
                         int offset = this.GetHorizontalScroll().GetCoordinate();
                         if (offset > 0)
                         {
-                            if (yz.Count > 0)
+                            if (visibleOwners.Count > 0)
                             {
                                 // This reduces the offset to its remainder modulo yz.Count. For
                                 // example, in grouping mode with 3 owners, offset 4 and day index
                                 // 2, the coordinate is 3 * 2 + 1 = 7.
-                                while (offset >= yz.Count)
-                                    offset -= yz.Count;
+                                while (offset >= visibleOwners.Count)
+                                    offset -= visibleOwners.Count;
 
                             }
                             else
@@ -517,7 +517,7 @@ namespace Janus.Windows.Schedule
             if (isLeft)
             {
                 dt = this.GetDateAt (this.ClientRectangle.Left + 1, scale.PartitionRectangle.Top);
-                if (dt != this.abn.Date)
+                if (dt != this.caretDate.Date)
                     return dt;
 
                 this.EnsureVisible(acm - 1);
@@ -529,15 +529,15 @@ namespace Janus.Windows.Schedule
                 dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
                 // When the re-read date is not later than abn's date, abn itself is returned. The
                 // caller then gets a zero delta and nothing moves.
-                if (dt > this.abn.Date)
+                if (dt > this.caretDate.Date)
                     return dt;
                 else
-                    return this.abn;
+                    return this.caretDate;
             }
             else
             {
                 dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
-                if (dt != this.abn.Date)
+                if (dt != this.caretDate.Date)
                     return dt;
 
                 this.EnsureVisible(acm + 1);
@@ -547,10 +547,10 @@ namespace Janus.Windows.Schedule
 
                 dt = this.GetDateAt (this.ClientRectangle.Left + 1, scale.PartitionRectangle.Top);
 
-                if (dt > this.abn.Date)
+                if (dt > this.caretDate.Date)
                     return dt;
                 else
-                    return this.abn;
+                    return this.caretDate;
             }
         }
 
@@ -583,7 +583,7 @@ namespace Janus.Windows.Schedule
             }
 
             //ignore keys when activeDateTime has not been set. i.e. no appointment has been selected by the user
-            if (this.aca != DateTime.MinValue && !this.agf)
+            if (this.selectionStart != DateTime.MinValue && !this.agf)
             {
                 TimeSpan delta = TimeSpan.Zero;
                 switch (e.KeyData)
@@ -591,14 +591,14 @@ namespace Janus.Windows.Schedule
                     case Keys.Left:
                         if (this.view == ScheduleView.WeekView)
                         {
-                            DayColumn scale = this.GetDayColumn(this.abn.Date);
+                            DayColumn scale = this.GetDayColumn(this.caretDate.Date);
                             if (scale != null)
                             {
                                 // In the week view, Left and Right jump to the day at the visible
                                 // border, or across it after scrolling one row. The delta is the
                                 // whole-day difference.
                                 DateTime newEndDate = this.GetBorderDate(true, scale);
-                                delta = newEndDate.Date - this.abn.Date;
+                                delta = newEndDate.Date - this.caretDate.Date;
                             }
                             else
                                 return;
@@ -610,9 +610,9 @@ namespace Janus.Windows.Schedule
                                 DayColumn dayColumn;
 
                                 if (this.IsGroupingOrganizerMode())
-                                    dayColumn = this.GetDayColumnEx(this.abn.Date, this.CurrentOwner);
+                                    dayColumn = this.GetDayColumnEx(this.caretDate.Date, this.CurrentOwner);
                                 else
-                                    dayColumn = this.GetDayColumn(this.abn.Date);
+                                    dayColumn = this.GetDayColumn(this.caretDate.Date);
 
                                 if (dayColumn != null &&  dayColumn.GetIndex() > 0)
                                 {
@@ -627,9 +627,9 @@ namespace Janus.Windows.Schedule
                                         // within acj. It keeps the time of day and a yy-minute
                                         // span, and in grouping mode the column's owner becomes
                                         // CurrentOwner.
-                                        this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
-                                        this.abn = this.aca;
-                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
+                                        this.selectionStart = targetColumn.GetDate().Add(this.selectionStart.TimeOfDay);
+                                        this.caretDate = this.selectionStart;
+                                        this.InitializeAppointmentEditing(new DateRange(this.selectionStart, this.selectionStart.AddMinutes(this.minuteInterval)));
                                         this.Invalidate();
 
                                         // Scroll only when the new column lies to the left of the
@@ -649,11 +649,11 @@ namespace Janus.Windows.Schedule
                     case Keys.Right:
                         if (this.view == ScheduleView.WeekView)
                         {
-                            DayColumn scale = this.GetDayColumn(this.abn.Date);
+                            DayColumn scale = this.GetDayColumn(this.caretDate.Date);
                             if (scale != null)
                             {
                                 DateTime newStartDate = this.GetBorderDate(false, scale);
-                                delta = newStartDate.Date - this.abn.Date;
+                                delta = newStartDate.Date - this.caretDate.Date;
                             }
                             else
                                 return;
@@ -665,9 +665,9 @@ namespace Janus.Windows.Schedule
                                 DayColumn dayColumn;
 
                                 if (this.IsGroupingOrganizerMode())
-                                    dayColumn = this.GetDayColumnEx(this.abn.Date, this.CurrentOwner);
+                                    dayColumn = this.GetDayColumnEx(this.caretDate.Date, this.CurrentOwner);
                                 else
-                                    dayColumn = this.GetDayColumn(this.abn.Date);
+                                    dayColumn = this.GetDayColumn(this.caretDate.Date);
 
                                 if (dayColumn != null &&  dayColumn.GetIndex() < this.acj.Count - 1)
                                 {
@@ -678,9 +678,9 @@ namespace Janus.Windows.Schedule
                                         if (this.IsGroupingOrganizerMode())
                                             this.CurrentOwner = targetColumn.GetOwner();
 
-                                        this.aca = targetColumn.GetDate().Add(this.aca.TimeOfDay);
-                                        this.abn = this.aca;
-                                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
+                                        this.selectionStart = targetColumn.GetDate().Add(this.selectionStart.TimeOfDay);
+                                        this.caretDate = this.selectionStart;
+                                        this.InitializeAppointmentEditing(new DateRange(this.selectionStart, this.selectionStart.AddMinutes(this.minuteInterval)));
                                         this.Invalidate();
 
                                         // This keeps the new column inside the DayColumns-wide
@@ -752,23 +752,23 @@ namespace Janus.Windows.Schedule
             {
                 // If aca's date is not shown, aca moves to the first shown day, but never before
                 // aev. The single-day view keeps aca's time of day and a yy-minute span.
-                if (!this.dates.Contains(this.aca.Date))
+                if (!this.dates.Contains(this.selectionStart.Date))
                 {
                     if (this.view != ScheduleView.SingleDay)
                     {
                         if (this.dates[0] >= this.minDate)
-                            this.aca = this.dates[0];
+                            this.selectionStart = this.dates[0];
                         else
-                            this.aca = this.minDate.Date;
+                            this.selectionStart = this.minDate.Date;
                         
-                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddDays(1)));
+                        this.InitializeAppointmentEditing(new DateRange(this.selectionStart, this.selectionStart.AddDays(1)));
                     }
                     else
                     {
-                        this.aca = this.dates[0].Add(this.aca.TimeOfDay);
-                        this.InitializeAppointmentEditing(new DateRange(this.aca, this.aca.AddMinutes(this.minuteInterval)));
+                        this.selectionStart = this.dates[0].Add(this.selectionStart.TimeOfDay);
+                        this.InitializeAppointmentEditing(new DateRange(this.selectionStart, this.selectionStart.AddMinutes(this.minuteInterval)));
                     }
-                    this.abn = this.aca;
+                    this.caretDate = this.selectionStart;
                 }
                 else
                 {
@@ -799,7 +799,7 @@ namespace Janus.Windows.Schedule
                 {
                     if (isAfter)
                     {
-                        foreach (ScheduleAppointment item in this.zs)
+                        foreach (ScheduleAppointment item in this.dayAppointments)
                         {
                             if (item.StartTime.Date >= appointmentsStartDate.Date &&
                                 item.StartTime.TimeOfDay >= appointmentsStartDate.TimeOfDay)
@@ -812,7 +812,7 @@ namespace Janus.Windows.Schedule
                         ScheduleAppointment foundAppointment = null;
 
                         availableTime = appointmentsStartDate.TimeOfDay;
-                        foreach (ScheduleAppointment item in this.zs)
+                        foreach (ScheduleAppointment item in this.dayAppointments)
                         {
                             if (item.StartTime.Date >= appointmentsStartDate.Date)
                             {
@@ -834,9 +834,9 @@ namespace Janus.Windows.Schedule
                 // Falls back to the first or last item. Both callers check that zs is non-empty
                 // first, since zs[0] would throw on an empty list.
                 if (isAfter)
-                    return (ScheduleAppointment)this.zs[0];
+                    return (ScheduleAppointment)this.dayAppointments[0];
                 else
-                    return (ScheduleAppointment)this.zs[this.zs.Count - 1];
+                    return (ScheduleAppointment)this.dayAppointments[this.dayAppointments.Count - 1];
             }
 
 
@@ -844,9 +844,9 @@ namespace Janus.Windows.Schedule
             ScheduleAppointment currentAppointment = null;
             int index;
 
-            for (index = 0; index < this.zs.Count; index++)
+            for (index = 0; index < this.dayAppointments.Count; index++)
             {
-                currentAppointment = (ScheduleAppointment)this.zs[index];
+                currentAppointment = (ScheduleAppointment)this.dayAppointments[index];
 
                 if (appointment == currentAppointment)
                 {
@@ -858,8 +858,8 @@ namespace Janus.Windows.Schedule
 
                     // Past the last item, selection moves on through SelectNextAppointment and
                     // null is returned.
-                    if (index <= this.zs.Count - 2)
-                        return (ScheduleAppointment)this.zs[index + 1];
+                    if (index <= this.dayAppointments.Count - 2)
+                        return (ScheduleAppointment)this.dayAppointments[index + 1];
                     else
                     {
                         this.SelectNextAppointment(isAfter);
@@ -900,13 +900,13 @@ namespace Janus.Windows.Schedule
                     if (this.view == ScheduleView.SingleDay)
                     {
                         if (this.agu)
-                            this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
                         else
-                            this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
                     }
 
-                    if (this.zs.Count > 0)
-                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+                    if (this.dayAppointments.Count > 0)
+                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.dayAppointments[0]);
 
                     if (nextAppointmentRectangle != null)
                     {
@@ -932,12 +932,12 @@ namespace Janus.Windows.Schedule
                     dayColumn = this.acj.GetItemByScaleIndex(index);
 
                     if (this.agu)
-                        this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                        this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
                     else
-                        this.zs = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+                        this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
 
-                    if (this.zs.Count > 0)
-                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+                    if (this.dayAppointments.Count > 0)
+                        nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.dayAppointments[0]);
 
                     if (nextAppointmentRectangle != null)
                     {
@@ -964,7 +964,7 @@ namespace Janus.Windows.Schedule
             }
 
             // With abz cleared, the next SelectNextAppointmentRow starts from abu.Start.
-            this.abz = null;
+            this.pressedRenderer = null;
 
             this.Invalidate();
         }
@@ -978,9 +978,9 @@ namespace Janus.Windows.Schedule
 
             // With abz set, the search continues from its appointment. Without an editing
             // appointment, the call reports success and moves nothing.
-            if (this.abz != null)
+            if (this.pressedRenderer != null)
             {
-                nextAppointment = this.abz.GetAppointment();
+                nextAppointment = this.pressedRenderer.GetAppointment();
                 appointmentsStartDayTime = nextAppointment.StartTime;
                 if (!this.HasEditingAppointment())
                     return true;
@@ -1000,7 +1000,7 @@ namespace Janus.Windows.Schedule
                     return true;
                 }
 
-                this.zs = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate(), selectedDayColumn.GetOwner()).GetAppointments();
+                this.dayAppointments = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate(), selectedDayColumn.GetOwner()).GetAppointments();
 
             }
             else
@@ -1013,13 +1013,13 @@ namespace Janus.Windows.Schedule
                     return true;
                 }
 
-                this.zs = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate()).GetAppointments();
+                this.dayAppointments = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate()).GetAppointments();
 
             }
 
             DayColumn startDayColumn = selectedDayColumn;
 
-            if (this.zs.Count > 0)
+            if (this.dayAppointments.Count > 0)
             {
                 nextAppointmentRectangle = this.GetExactAppointmentRectangle(this.GetAppointmentAfter(nextAppointment, isAfter, appointmentsStartDayTime));
                 isValid = true;
@@ -1036,14 +1036,14 @@ namespace Janus.Windows.Schedule
 
                         startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
                         if (this.agu)
-                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
                         else
-                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
 
 
-                        if (this.zs.Count > 0)
+                        if (this.dayAppointments.Count > 0)
                         {
-                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[0]);
+                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.dayAppointments[0]);
                             isValid = true;
                         }
 
@@ -1064,13 +1064,13 @@ namespace Janus.Windows.Schedule
 
                         startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
                         if (this.agu)
-                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
                         else
-                            this.zs = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
 
-                        if (this.zs.Count > 0)
+                        if (this.dayAppointments.Count > 0)
                         {
-                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.zs[this.zs.Count - 1]);
+                            nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.dayAppointments[this.dayAppointments.Count - 1]);
                             isValid = true;
                         }
 
@@ -1109,7 +1109,7 @@ namespace Janus.Windows.Schedule
             {
                 this.selectedAppointments.Clear();
                 this.currentAppointment = null;
-                this.abz = null;
+                this.pressedRenderer = null;
                 // The sound plays only when appointments were found but none lay in the direction
                 // of travel.
                 if (isValid)
@@ -1135,12 +1135,12 @@ namespace Janus.Windows.Schedule
             {
                 // Outside the single-day view, only the current zs is used, with no column scan. A
                 // null appointment starts from its first or last item.
-                if (this.zs != null && this.zs.Count > 0)
+                if (this.dayAppointments != null && this.dayAppointments.Count > 0)
                 {
                     ScheduleAppointment nextAppointment = null;
-                    if (this.abz != null)
+                    if (this.pressedRenderer != null)
                     {
-                        nextAppointment = this.abz.GetAppointment();
+                        nextAppointment = this.pressedRenderer.GetAppointment();
                         if (!this.HasEditingAppointment())
                             return true;
                     }
@@ -1165,7 +1165,7 @@ namespace Janus.Windows.Schedule
                     {
                         this.selectedAppointments.Clear();
                         this.currentAppointment = null;
-                        this.abz = null;
+                        this.pressedRenderer = null;
                     }
                 }
             }

@@ -20,7 +20,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (agy)
 			{
-				if (agw.a(keyData))
+				if (ownerDropDown.a(keyData))
 				{
 					return true;
 				}
@@ -105,8 +105,8 @@ namespace Janus.Windows.Schedule
 					// Anchor and caret move only when a date was found. MinValue means no date.
 					if (dateTime3 > DateTime.MinValue)
 					{
-						abn = dateTime3;
-						aca = dateTime3;
+						caretDate = dateTime3;
+						selectionStart = dateTime3;
 						Invalidate();
 					}
 					return true;
@@ -136,8 +136,8 @@ namespace Janus.Windows.Schedule
 					}
 					if (dateTime5 > DateTime.MinValue)
 					{
-						abn = dateTime5;
-						aca = dateTime5;
+						caretDate = dateTime5;
+						selectionStart = dateTime5;
 						Invalidate();
 					}
 					return true;
@@ -159,14 +159,14 @@ namespace Janus.Windows.Schedule
 					}
 					if (keyData == Keys.F2)
 					{
-						if (abz != null && !agf)
+						if (pressedRenderer != null && !agf)
 						{
-							abz.ayq();
+							pressedRenderer.ayq();
 						}
 						return true;
 					}
 					// Range extension by keyboard needs ace and a caret date other than MinValue.
-					if (!ace || abn == DateTime.MinValue)
+					if (!ace || caretDate == DateTime.MinValue)
 					{
 						return base.ProcessDialogKey(keyData);
 					}
@@ -178,14 +178,14 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Left:
 						if (view == ScheduleView.WeekView)
 						{
-							JNSAA jnsaa = c(abn.Date);
+							JNSAA jnsaa = c(caretDate.Date);
 							if (jnsaa == null)
 							{
 								return true;
 							}
 							dateTime = a(true, jnsaa);
 							dateTime = dateTime.Date;
-							timeSpan = dateTime.Subtract(abn.Date);
+							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
 						else
 						{
@@ -194,7 +194,7 @@ namespace Janus.Windows.Schedule
 							{
 								// In day view, stepping onto a day that is not in zf pages the
 								// view instead of extending the range.
-								if (!dates.Contains(abn.AddDays(-1.0).Date))
+								if (!dates.Contains(caretDate.AddDays(-1.0).Date))
 								{
 									abm = false;
 									MovePrevious();
@@ -207,19 +207,19 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Right:
 						if (view == ScheduleView.WeekView)
 						{
-							JNSAA jnsaa2 = c(abn.Date);
+							JNSAA jnsaa2 = c(caretDate.Date);
 							if (jnsaa2 == null)
 							{
 								return true;
 							}
 							dateTime = a(false, jnsaa2);
 							dateTime = dateTime.Date;
-							timeSpan = dateTime.Subtract(abn.Date);
+							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
 						else
 						{
 							timeSpan = TimeSpan.FromDays(1.0);
-							if (view == ScheduleView.DayView && !dates.Contains(abn.AddDays(1.0).Date))
+							if (view == ScheduleView.DayView && !dates.Contains(caretDate.AddDays(1.0).Date))
 							{
 								abm = false;
 								MoveNext();
@@ -243,7 +243,7 @@ namespace Janus.Windows.Schedule
 							}
 							// Shift+Up must not carry abn into the previous day while abn is still
 							// the start of the range.
-							if (abn.Date != abn.Add(timeSpan).Date && abn == selectionRange.Start)
+							if (caretDate.Date != caretDate.Add(timeSpan).Date && caretDate == selectionRange.Start)
 							{
 								return true;
 							}
@@ -282,63 +282,63 @@ namespace Janus.Windows.Schedule
 						// consumed.
 						if (a(timeSpan) && timeSpan != TimeSpan.Zero)
 						{
-							abn = abn.Add(timeSpan);
+							caretDate = caretDate.Add(timeSpan);
 							// abn has moved before the anchor aca, so the range runs from abn to
 							// the anchor plus one slot or day. If the anchor's day is no longer in
 							// zf, the anchor is reset to abn.Date.
-							if (abn < aca)
+							if (caretDate < selectionStart)
 							{
-								if (!dates.Contains(aca.Date))
+								if (!dates.Contains(selectionStart.Date))
 								{
-									aca = abn.Date;
+									selectionStart = caretDate.Date;
 								}
 								if (view == ScheduleView.DayView)
 								{
-									a(new DateRange(abn, aca.AddMinutes(minuteInterval)));
+									a(new DateRange(caretDate, selectionStart.AddMinutes(minuteInterval)));
 								}
 								else
 								{
-									a(new DateRange(abn, aca.AddDays(1.0)));
+									a(new DateRange(caretDate, selectionStart.AddDays(1.0)));
 								}
 							}
-							else if (abn > aca)
+							else if (caretDate > selectionStart)
 							{
 								// If the anchor's day has left zf, the anchor is placed on the day
 								// after abn.
-								if (!dates.Contains(aca.Date))
+								if (!dates.Contains(selectionStart.Date))
 								{
-									aca = abn.Date.AddDays(1.0);
+									selectionStart = caretDate.Date.AddDays(1.0);
 								}
 								if (view == ScheduleView.DayView)
 								{
 									// If abn has only reached the current End, it steps once more
 									// so that the range actually grows by one slot.
-									if (abn == selectionRange.End)
+									if (caretDate == selectionRange.End)
 									{
-										abn = abn.Add(timeSpan);
+										caretDate = caretDate.Add(timeSpan);
 									}
-									a(new DateRange(selectionRange.Start, abn));
+									a(new DateRange(selectionRange.Start, caretDate));
 								}
 								else
 								{
-									a(new DateRange(selectionRange.Start, abn.AddDays(1.0)));
+									a(new DateRange(selectionRange.Start, caretDate.AddDays(1.0)));
 								}
 							}
-							else if (abn == aca && view == ScheduleView.DayView)
+							else if (caretDate == selectionStart && view == ScheduleView.DayView)
 							{
 								if (timeSpan < TimeSpan.Zero && keyData == (Keys.Shift | Keys.Up))
 								{
-									abn = abn.Add(timeSpan);
-									a(new DateRange(abn, selectionRange.End));
+									caretDate = caretDate.Add(timeSpan);
+									a(new DateRange(caretDate, selectionRange.End));
 								}
 								else
 								{
-									a(new DateRange(abn, abn.AddMinutes(minuteInterval)));
+									a(new DateRange(caretDate, caretDate.AddMinutes(minuteInterval)));
 								}
 							}
 							else
 							{
-								a(new DateRange(abn, abn.AddDays(1.0)));
+								a(new DateRange(caretDate, caretDate.AddDays(1.0)));
 							}
 							a(keyData);
 							w();
@@ -357,7 +357,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private bool a(TimeSpan offset)
 		{
-			DateTime dateTime = abn.Add(offset);
+			DateTime dateTime = caretDate.Add(offset);
 			if (dateTime < minDate || dateTime.Date > maxDate)
 			{
 				return false;
@@ -367,7 +367,7 @@ namespace Janus.Windows.Schedule
 
 		private JNSS a(ScheduleAppointment appointment)
 		{
-			foreach (JNSS item in aeo)
+			foreach (JNSS item in dayItems)
 			{
 				if (item.a() == appointment)
 				{
@@ -376,7 +376,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in aep)
+				foreach (JNSS item2 in monthItems)
 				{
 					if (item2.a() == appointment)
 					{
@@ -501,17 +501,17 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void b(ScheduleAppointment appointment)
 		{
-			if (abs != null)
+			if (appointmentEditor != null)
 			{
-				a((Control)abs, true);
+				a((Control)appointmentEditor, true);
 				agf = false;
-				abs.Dispose();
-				abs = null;
-				if (appointment == agg)
+				appointmentEditor.Dispose();
+				appointmentEditor = null;
+				if (appointment == editedAppointment)
 				{
-					Appointments.Remove(agg);
+					Appointments.Remove(editedAppointment);
 				}
-				agg = null;
+				editedAppointment = null;
 				Invalidate(true);
 				JNSAD.a(this);
 			}
@@ -519,7 +519,7 @@ namespace Janus.Windows.Schedule
 
 		internal void b(JNSS item)
 		{
-			if (abz != null && abz != item)
+			if (pressedRenderer != null && pressedRenderer != item)
 			{
 				z();
 			}
@@ -537,21 +537,21 @@ namespace Janus.Windows.Schedule
 					text = item.a().Text;
 				}
 				a(new JNSAC(this, item.a(), xy));
-				if (view == ScheduleView.DayView && aep.Contains(item))
+				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
-					acf.Controls.Add(abs);
+					acf.Controls.Add(appointmentEditor);
 				}
 				else
 				{
-					Controls.Add(abs);
+					Controls.Add(appointmentEditor);
 				}
 				agf = true;
-				abz = item;
+				pressedRenderer = item;
 				// The Graphics object is disposed even if item.a throws.
 				System.Drawing.Graphics val = CreateGraphics();
 				try
 				{
-					item.a(val, abs);
+					item.a(val, appointmentEditor);
 				}
 				finally
 				{
@@ -560,16 +560,16 @@ namespace Janus.Windows.Schedule
 						val.Dispose();
 					}
 				}
-				abs.sd.BackColor = item.ky;
-				abs.sd.ForeColor = item.kz;
-				abs.sd.Text = text;
-				((TextBoxBase)abs.sd).SelectionStart = text.Length;
-				((TextBoxBase)abs.sd).ScrollToCaret();
-				JNSAD.a(abs.sd);
+				appointmentEditor.sd.BackColor = item.ky;
+				appointmentEditor.sd.ForeColor = item.kz;
+				appointmentEditor.sd.Text = text;
+				((TextBoxBase)appointmentEditor.sd).SelectionStart = text.Length;
+				((TextBoxBase)appointmentEditor.sd).ScrollToCaret();
+				JNSAD.a(appointmentEditor.sd);
 			}
 			else
 			{
-				abz = item;
+				pressedRenderer = item;
 			}
 		}
 
@@ -579,10 +579,10 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool x()
 		{
-			if (abs != null)
+			if (appointmentEditor != null)
 			{
-				ScheduleAppointment schedAppointment = abs.sf;
-				string text = abs.sd.Text;
+				ScheduleAppointment schedAppointment = appointmentEditor.sf;
+				string text = appointmentEditor.sd.Text;
 				ValidatingAppointmentTextEventArgs validatingAppointmentTextEventArgs = new ValidatingAppointmentTextEventArgs(schedAppointment, text);
 				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
 				if (!validatingAppointmentTextEventArgs.Cancel)
@@ -591,7 +591,7 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					JNSAD.a(abs.sd);
+					JNSAD.a(appointmentEditor.sd);
 				}
 				return !validatingAppointmentTextEventArgs.Cancel;
 			}
@@ -600,7 +600,7 @@ namespace Janus.Windows.Schedule
 
 		internal JNSAC y()
 		{
-			return abs;
+			return appointmentEditor;
 		}
 
 		/// <summary>
@@ -609,24 +609,24 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void a(JNSAC editor)
 		{
-			if (abs != editor)
+			if (appointmentEditor != editor)
 			{
 				if (editor == null && !abr)
 				{
 					return;
 				}
-				if (abs != null)
+				if (appointmentEditor != null)
 				{
 					abr = false;
-					a((Control)abs, true);
-					abs.sf.Text = abs.sd.Text;
-					y(abs.sf);
+					a((Control)appointmentEditor, true);
+					appointmentEditor.sf.Text = appointmentEditor.sd.Text;
+					y(appointmentEditor.sf);
 					agf = false;
-					agg = null;
-					if (abs != null)
+					editedAppointment = null;
+					if (appointmentEditor != null)
 					{
-						abs.Dispose();
-						abs = null;
+						appointmentEditor.Dispose();
+						appointmentEditor = null;
 					}
 					Invalidate(true);
 				}
@@ -635,10 +635,10 @@ namespace Janus.Windows.Schedule
 				{
 					agf = false;
 				}
-				abs = editor;
-				if (abs != null)
+				appointmentEditor = editor;
+				if (appointmentEditor != null)
 				{
-					a((Control)abs, false);
+					a((Control)appointmentEditor, false);
 				}
 			}
 		}
@@ -648,9 +648,9 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void z()
 		{
-			if (agf && abs != null)
+			if (agf && appointmentEditor != null)
 			{
-				ScheduleAppointment sf = abs.sf;
+				ScheduleAppointment sf = appointmentEditor.sf;
 				if (x())
 				{
 					sf.Selected = false;
@@ -741,9 +741,9 @@ namespace Janus.Windows.Schedule
 				{
 					selectionRange = value;
 					OnSelectedDaysChanged(EventArgs.Empty);
-					aca = selectionRange.Start;
+					selectionStart = selectionRange.Start;
 					w();
-					aca = selectionRange.Start;
+					selectionStart = selectionRange.Start;
 					Invalidate();
 				}
 			}
@@ -845,7 +845,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (view == ScheduleView.DayView)
 				{
-					return GetTimeAt(new System.Drawing.Point(ach, ClientRectangle.Bottom - 5));
+					return GetTimeAt(new System.Drawing.Point(dayAreaLeft, ClientRectangle.Bottom - 5));
 				}
 				return new TimeSpan(24, 0, 0);
 			}
@@ -956,7 +956,7 @@ namespace Janus.Windows.Schedule
 		{
 			au();
 			agd = false;
-			foreach (JNSS item in aeo)
+			foreach (JNSS item in dayItems)
 			{
 				if (item.jz.Contains(e.X, e.Y))
 				{
@@ -967,7 +967,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in aep)
+				foreach (JNSS item2 in monthItems)
 				{
 					if (item2.jz.Contains(e.X, e.Y))
 					{
@@ -1024,7 +1024,7 @@ namespace Janus.Windows.Schedule
 				return null;
 			}
 			JNSS jNSS = null;
-			foreach (JNSS item in aeo)
+			foreach (JNSS item in dayItems)
 			{
 				if (item.a().Equals(aby))
 				{
@@ -1037,7 +1037,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in aep)
+				foreach (JNSS item2 in monthItems)
 				{
 					if (item2.a().Equals(aby))
 					{
@@ -1065,7 +1065,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (JNSS item in aeo)
+				foreach (JNSS item in dayItems)
 				{
 					if (item.jz.Contains(e.X, e.Y))
 					{
@@ -1078,7 +1078,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in aep)
+				foreach (JNSS item2 in monthItems)
 				{
 					if (item2.jz.Contains(e.X, e.Y))
 					{
@@ -1104,7 +1104,7 @@ namespace Janus.Windows.Schedule
 					acu = true;
 					bool allowDrop = AllowDrop;
 					JNSAD.a(this, true);
-					acc = System.Drawing.Point.Empty;
+					autoScrollAnchor = System.Drawing.Point.Empty;
 					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
 					// restored after it.
 					DoDragDrop(DayColumns, DragDropEffects.Scroll | DragDropEffects.Copy | DragDropEffects.Move);
@@ -1112,7 +1112,7 @@ namespace Janus.Windows.Schedule
 					{
 						// DayColumns comes from integer division, so the result is truncated. For
 						// example, (500 - (54 - 4)) / 90 gives 5.
-						DayColumns = (i() - (ach - 4)) / agk;
+						DayColumns = (i() - (dayAreaLeft - 4)) / agk;
 					}
 					JNSAD.a(this, allowDrop);
 					Invalidate(true);
@@ -1131,7 +1131,7 @@ namespace Janus.Windows.Schedule
 						{
 							// The splitter hot zone is the 5 px strip to the left of each column,
 							// from zo down for the column's height.
-							empty = new System.Drawing.Rectangle(item3.rz.X - 5, zo, 5, item3.rz.Height);
+							empty = new System.Drawing.Rectangle(item3.rz.X - 5, headerHeight, 5, item3.rz.Height);
 							if (empty.Contains(e.X, e.Y))
 							{
 								acu = true;
@@ -1148,7 +1148,7 @@ namespace Janus.Windows.Schedule
 					JNSAJ header = this.e(point.X, point.Y);
 					a(header);
 				}
-				if (e.Button == MouseButtons.Left && ace && aca > DateTime.MinValue && !acd)
+				if (e.Button == MouseButtons.Left && ace && selectionStart > DateTime.MinValue && !acd)
 				{
 					if (!agf && agd)
 					{
@@ -1189,12 +1189,12 @@ namespace Janus.Windows.Schedule
 							// anchor plus one slot or day, and dragging after it selects from the
 							// anchor to the mouse position plus one. A() runs before and after so
 							// that both the old and the new ranges are repainted.
-							if (dateTime < aca)
+							if (dateTime < selectionStart)
 							{
 								if (dateTime != selectionRange.Start)
 								{
 									A();
-									DateTime rangeEnd = ((view != ScheduleView.DayView) ? aca.AddDays(1.0) : aca.AddMinutes(minuteInterval));
+									DateTime rangeEnd = ((view != ScheduleView.DayView) ? selectionStart.AddDays(1.0) : selectionStart.AddMinutes(minuteInterval));
 									a(dateTime, rangeEnd);
 									A();
 								}
@@ -1202,7 +1202,7 @@ namespace Janus.Windows.Schedule
 							else if (dateTime != selectionRange.Start || dateTime != selectionRange.End)
 							{
 								A();
-								DateTime rangeStart = aca;
+								DateTime rangeStart = selectionStart;
 								DateTime rangeEnd = ((view != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(minuteInterval));
 								a(rangeStart, rangeEnd);
 								A();
@@ -1259,9 +1259,9 @@ namespace Janus.Windows.Schedule
 					g(acm - 1);
 				}
 			}
-			else if (agw != null)
+			else if (ownerDropDown != null)
 			{
-				((ScrollableBase)agw).a(delta);
+				((ScrollableBase)ownerDropDown).a(delta);
 			}
 		}
 
@@ -1284,25 +1284,25 @@ namespace Janus.Windows.Schedule
 		private void a(System.Drawing.Rectangle bounds, bool activate)
 		{
 			agy = true;
-			agw.a(CurrentOwner);
+			ownerDropDown.a(CurrentOwner);
 			// When the list would be taller than Height minus afu.Height, it is cut to whole rows
 			// of aar and then gets 2 * gv added. For example, 300 - 40 = 260, 260 - 260 % 18 =
 			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for agw.b.
 			if (bounds.Height > Height - afu.Height)
 			{
 				bounds.Height = Height - afu.Height;
-				bounds.Height -= bounds.Height % aar;
+				bounds.Height -= bounds.Height % rowHeight;
 				bounds.Height += gv * 2;
-				((ScrollableBase)agw).a(true);
-				int num = bounds.Height / aar;
-				agw.b(0, yz.Count - 1, num, 0);
+				((ScrollableBase)ownerDropDown).a(true);
+				int num = bounds.Height / rowHeight;
+				ownerDropDown.b(0, visibleOwners.Count - 1, num, 0);
 			}
 			else
 			{
-				((ScrollableBase)agw).a(false);
+				((ScrollableBase)ownerDropDown).a(false);
 			}
-			agw.Drop(bounds, this, yz, aar);
-			JNSAD.b(agw, activate);
+			ownerDropDown.Drop(bounds, this, visibleOwners, rowHeight);
+			JNSAD.b(ownerDropDown, activate);
 		}
 
 		/// <summary>

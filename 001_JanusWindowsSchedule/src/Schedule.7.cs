@@ -276,7 +276,7 @@ namespace Janus.Windows.Schedule
                     }
                 }
 
-                zn = true;
+                appointmentsLayoutDirty = true;
                 afw = true;
 
                 Invalidate();
@@ -293,7 +293,7 @@ namespace Janus.Windows.Schedule
             ScheduleAppointment deleteAppointment = GetItemAtPosition(listPosition);
             if (deleteAppointment != null)
             {
-                zn = true;
+                appointmentsLayoutDirty = true;
 
                 // The appointment is removed from both zb and zc.
                 appointments.a(deleteAppointment);
@@ -349,9 +349,9 @@ namespace Janus.Windows.Schedule
                     {
                         appointments.a();
                         allAppointments.a();
-                        aat = true;
+                        dataBinding = true;
                         X();
-                        aat = false;
+                        dataBinding = false;
                     }
                 }
 
@@ -362,9 +362,9 @@ namespace Janus.Windows.Schedule
                     allAppointments.a();
 
                     // aat is raised only for the duration of X().
-                    aat = true;
+                    dataBinding = true;
                     X();
-                    aat = false;
+                    dataBinding = false;
                 }
             }
         }
@@ -419,9 +419,9 @@ namespace Janus.Windows.Schedule
 
                 // Resets all
                 case ListChangedType.Reset:
-                    aat = true;
+                    dataBinding = true;
                     X();
-                    aat = false;
+                    dataBinding = false;
                     break;
             }
         }
@@ -656,28 +656,28 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private void ReadFormatStyles(JanusLayoutWriter data)
         {
-            if (ShouldSerializeAllDayAreaBackgroundStyle()) data.AddValue("AllDayAreaBackgroundStyle", yr);
-            if (ShouldSerializeAlternatingHourBackgroundStyle()) data.AddValue("AlternatingHourBackgroundStyle", ym);
-            if (ShouldSerializeAlternatingMonthDaysFormatStyle()) data.AddValue("AlternatingMonthDaysFormatStyle", yl);
-            if (ShouldSerializeAlternatingWorkingHourBackgroundStyle()) data.AddValue("AlternatingWorkingHourBackgroundStyle", yu);
+            if (ShouldSerializeAllDayAreaBackgroundStyle()) data.AddValue("AllDayAreaBackgroundStyle", allDayAreaBackgroundStyle);
+            if (ShouldSerializeAlternatingHourBackgroundStyle()) data.AddValue("AlternatingHourBackgroundStyle", alternatingHourBackgroundStyle);
+            if (ShouldSerializeAlternatingMonthDaysFormatStyle()) data.AddValue("AlternatingMonthDaysFormatStyle", alternatingMonthDaysFormatStyle);
+            if (ShouldSerializeAlternatingWorkingHourBackgroundStyle()) data.AddValue("AlternatingWorkingHourBackgroundStyle", alternatingWorkingHourBackgroundStyle);
             if (ShouldSerializeAppointmentOutLineColor()) data.AddValue("AppointmentOutLineColor", appointmentOutLineColor);
-            if (ShouldSerializeAppointmentsFormatStyle()) data.AddValue("AppointmentsFormatStyle", ys);
+            if (ShouldSerializeAppointmentsFormatStyle()) data.AddValue("AppointmentsFormatStyle", appointmentsFormatStyle);
             if (ShouldSerializeBackColor()) data.AddValue("BackColor", this.BackColor);
-            if (ShouldSerializeBlendColor()) data.AddValue("BlendColor", yg);
+            if (ShouldSerializeBlendColor()) data.AddValue("BlendColor", blendColor);
             if (ShouldSerializeDayFont()) data.AddValue("DayFont", dayFont);
             if (ShouldSerializeFlatBorderColor()) data.AddValue("FlatBorderColor", this.FlatBorderColor);
             if (ShouldSerializeGridLineColor()) data.AddValue("GridLineColor", gridColor);
-            if (ShouldSerializeHeadersFormatStyle()) data.AddValue("HeadersFormatStyle", yq);
-            if (ShouldSerializeHourBackgroundStyle()) data.AddValue("HourBackgroundStyle", yi);
-            if (ShouldSerializeMonthDaysFormatStyle()) data.AddValue("MonthDaysFormatStyle", yk);
+            if (ShouldSerializeHeadersFormatStyle()) data.AddValue("HeadersFormatStyle", headersFormatStyle);
+            if (ShouldSerializeHourBackgroundStyle()) data.AddValue("HourBackgroundStyle", hourBackgroundStyle);
+            if (ShouldSerializeMonthDaysFormatStyle()) data.AddValue("MonthDaysFormatStyle", monthDaysFormatStyle);
             if (ShouldSerializeMonthFont()) data.AddValue("MonthFont", monthFont);
             if (ShouldSerializeScrollBarStyle()) data.AddValue("ScrollBarStyle", this.ScrollBarStyle);
-            if (ShouldSerializeSelectedFormatStyle()) data.AddValue("SelectedFormatStyle", yn);
-            if (ShouldSerializeSelectedInactiveFormatStyle()) data.AddValue("SelectedInactiveFormatStyle", yo);
-            if (ShouldSerializeTimeNavigatorFormatStyle()) data.AddValue("TimeNavigatorFormatStyle", yp);
-            if (ShouldSerializeWeekDaysBackgroundStyle()) data.AddValue("WeekDaysBackgroundStyle", yj);
+            if (ShouldSerializeSelectedFormatStyle()) data.AddValue("SelectedFormatStyle", selectedFormatStyle);
+            if (ShouldSerializeSelectedInactiveFormatStyle()) data.AddValue("SelectedInactiveFormatStyle", selectedInactiveFormatStyle);
+            if (ShouldSerializeTimeNavigatorFormatStyle()) data.AddValue("TimeNavigatorFormatStyle", timeNavigatorFormatStyle);
+            if (ShouldSerializeWeekDaysBackgroundStyle()) data.AddValue("WeekDaysBackgroundStyle", weekDaysBackgroundStyle);
             if (ShouldSerializeWeekFont()) data.AddValue("WeekFont", weekFont);
-            if (ShouldSerializeWorkingHourBackgroundStyle()) data.AddValue("WorkingHourBackgroundStyle", yt);
+            if (ShouldSerializeWorkingHourBackgroundStyle()) data.AddValue("WorkingHourBackgroundStyle", workingHourBackgroundStyle);
             if (this.VisualStyle != VisualStyle.Standard) data.AddValue("VisualStyle", this.VisualStyle);
             if (VisualStyleAreas.a()) data.AddValue("VisualStyleAreas", VisualStyleAreas);
             if (defaultAlpha != 255) data.AddValue("BackgroundAlpha", defaultAlpha);
@@ -687,10 +687,10 @@ namespace Janus.Windows.Schedule
             if (this.BackgroundImage != null) data.AddValue("BackgroundImage", this.BackgroundImage);
             if (backgroundImageDrawMode != default(ImageDrawMode)) data.AddValue("BackgroundImageDrawMode", backgroundImageDrawMode);
             if (this.BorderStyle != BorderStyle.SunkenLight3D) data.AddValue("BorderStyle", this.BorderStyle);
-            if (afj != ClockStyle.Enhanced) data.AddValue("ClockStyle", afj);
-            if (yf != 0f) data.AddValue("FlatBorderAlpha", yf);
-            if (afl != Appearance.Light3D) data.AddValue("Appearance", afl);
-            if (!agm) data.AddValue("AutoNavigate", agm);
+            if (clockStyle != ClockStyle.Enhanced) data.AddValue("ClockStyle", clockStyle);
+            if (flatBorderAlpha != 0f) data.AddValue("FlatBorderAlpha", flatBorderAlpha);
+            if (appearance != Appearance.Light3D) data.AddValue("Appearance", appearance);
+            if (!autoNavigate) data.AddValue("AutoNavigate", autoNavigate);
             if (!showAllDayArea) data.AddValue("ColorDate", showAllDayArea);
             if (this.ThemedAreas != ThemedArea.All) data.AddValue("ThemedAreas", this.ThemedAreas);
             if (this.View != default(ScheduleView)) data.AddValue("View", this.View);

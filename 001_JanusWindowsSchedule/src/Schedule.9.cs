@@ -455,7 +455,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.listManager != null)
             {
-                if (this.aat)
+                if (this.dataBinding)
                 {
                     // This throws whenever aat is set, so a write made while the schedule is
                     // loading fails instead of changing the source in the middle of the load.
@@ -555,7 +555,7 @@ namespace Janus.Windows.Schedule
                 return;
             }
 
-            if (this.aat)
+            if (this.dataBinding)
             {
                 throw new InvalidOperationException("Schedule is already beeing loaded. Can not perform the operation because it cause a recursive loading.");
             }

@@ -50,6 +50,30 @@ namespace Janus.Windows.Schedule
 		private string customDateFormat = string.Empty;
 		private int minuteInterval = 30;
 		internal DateRange selectionRange;
+		internal DateTime caretDate;
+		internal ArrayList dayAppointments;
+		internal AppointmentRenderer pressedRenderer;
+		private ArrayList dayItems = new ArrayList();
+		private ArrayList monthItems = new ArrayList();
+		private int monthItemIndex;
+		private int buttonIndex;
+		private ArrayList buttons = new ArrayList();
+		private int dayAreaLeft;
+		internal DateTime dragDate;
+		private OwnerDropDownList ownerDropDown;
+		private ArrayList slotColumns;
+		private ArrayList visibleOwners = new ArrayList();
+		private Point autoScrollAnchor;
+		private bool autoScrollVertical;
+		private bool autoScrollForward;
+		private int firstColumn;
+		private ArrayList allDayAppointments = new ArrayList();
+		private DateTime dragEndTime;
+		private bool autoNavigate = true;
+		internal ArrayList draggedAppointments;
+		private float flatBorderAlpha;
+		private static object licenseContextKey = new object();
+		internal bool appointmentsLayoutDirty;
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;
@@ -674,12 +698,12 @@ namespace Janus.Windows.Schedule
 					try
 					{
 						LicenseManager.CurrentContext = new ScheduleLicenseContext();
-						LicenseManager.LockContext(ye);
+						LicenseManager.LockContext(licenseContextKey);
 						license = (ScheduleLicenseProvider.ScheduleLicense)LicenseManager.Validate(typeof(Schedule), this);
 					}
 					finally
 					{
-						LicenseManager.UnlockContext(ye);
+						LicenseManager.UnlockContext(licenseContextKey);
 						LicenseManager.CurrentContext = currentContext;
 					}
 				}

@@ -1057,7 +1057,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void InvalidateSchedule()
 		{
-			schedule.zn = true;
+			schedule.appointmentsLayoutDirty = true;
 			schedule.Invalidate();
 		}
 		public ScheduleAppointment this[int index]

@@ -12,29 +12,29 @@ namespace Janus.Windows.Schedule
 	{
 		void Layout(JanusLayoutReader reader)
 		{
-			Layout(reader,"AppointmentFormatStyle", this.yr);
-			Layout(reader,"AppointmentOnSelectFormatStyle", this.ym);
-			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.yl);
-			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.yu);
+			Layout(reader,"AppointmentFormatStyle", this.allDayAreaBackgroundStyle);
+			Layout(reader,"AppointmentOnSelectFormatStyle", this.alternatingHourBackgroundStyle);
+			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.alternatingMonthDaysFormatStyle);
+			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.alternatingWorkingHourBackgroundStyle);
 			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas);
 			this.appointmentOutLineColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BorderColor", typeof(Color), SystemColors.WindowFrame);
-			Layout(reader,"CaptionFormatStyle", this.ys);
+			Layout(reader,"CaptionFormatStyle", this.appointmentsFormatStyle);
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColor", typeof(Color), SystemColors.Window);
-			this.yg = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColorDown", typeof(Color), SystemColors.Window);
+			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColorDown", typeof(Color), SystemColors.Window);
 			this.dayFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "CaptionHeaderFont", typeof(Font), null);
 			this.FlatBorderColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "FlatBorderColor", typeof(Color), SystemColors.ControlDark);
 			this.gridColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ForeColor", typeof(Color), Color.Empty);
-			Layout(reader,"DayHeaderFormatStyle", this.yq);
-			Layout(reader,"HeaderFormatStyle", this.yi);
-			Layout(reader,"MonthHeaderFormatStyle", this.yk);
+			Layout(reader,"DayHeaderFormatStyle", this.headersFormatStyle);
+			Layout(reader,"HeaderFormatStyle", this.hourBackgroundStyle);
+			Layout(reader,"MonthHeaderFormatStyle", this.monthDaysFormatStyle);
 			this.monthFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthHeaderFont", typeof(Font), null);
 			reader.DeserializeObject("ToolTipFormatStyle", this.ToolTipFormatStyle);
-			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yn);
-			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yo);
-			Layout(reader,"ᒽᓒᓖᓎᒷᓊᓟᓒᓐᓊᓝᓘᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.yp);
-			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yj);
+			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.selectedFormatStyle);
+			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.selectedInactiveFormatStyle);
+			Layout(reader,"ᒽᓒᓖᓎᒷᓊᓟᓒᓐᓊᓝᓘᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.timeNavigatorFormatStyle);
+			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.weekDaysBackgroundStyle);
 			this.weekFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
-			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.yt);
+			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.workingHourBackgroundStyle);
 			this.defaultAlpha = (int)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlpha", typeof(int), 255);
 			this.defaultAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
 			this.defaultBackColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
@@ -42,10 +42,10 @@ namespace Janus.Windows.Schedule
 			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImage", typeof(Image), null);
 			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
 			this.BorderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader, "BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
-			this.afj = (ClockStyle)JanusLayoutReader.GetPropertyValue(reader, "ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
-			this.yf = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
-			this.afl = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
-			this.agm = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawWorkingHours", typeof(bool), true);
+			this.clockStyle = (ClockStyle)JanusLayoutReader.GetPropertyValue(reader, "ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
+			this.flatBorderAlpha = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
+			this.appearance = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
+			this.autoNavigate = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawWorkingHours", typeof(bool), true);
 			this.showAllDayArea = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawCaptionHeader", typeof(bool), true);
 			this.ThemedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, "ThemedAreas", typeof(ThemedArea), ThemedArea.All);
 			this.View = (ScheduleView)JanusLayoutReader.GetPropertyValue(reader, "View", typeof(ScheduleView), ScheduleView.DayView);
