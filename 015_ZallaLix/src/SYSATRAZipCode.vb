@@ -24,7 +24,7 @@ Public Class SYSATRAZipCode
         If Val(zipcode.ZipListUC) = 0 Then
             ' The new code is written into the passed record before the insert, so it is sent as
             ' @ZipListUC and the record holds it afterwards.
-            zipcode.ZipListUC = CStr(GetNextUniqueCode("tblZipList", "ZipCodeUC", "", 0L, False))
+            zipcode.ZipListUC = CStr(GetNextUniqueCode("tblZipList", "ZipListUC", "", 0L, False))
             Return AddZipCode(zipcode)
         Else
             Return UpdateZipCode(zipcode)
