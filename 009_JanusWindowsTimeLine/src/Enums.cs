@@ -115,6 +115,7 @@ namespace Janus.Windows.TimeLine
 	[Flags]
 	public enum DayOfWeek
 	{
+		Empty = 0,
 		Sunday = 1,
 		Monday = 2,
 		Tuesday = 4,
@@ -280,6 +281,7 @@ namespace Janus.Windows.TimeLine
 	[Flags]
 	internal enum PersistenceMode
 	{
+		None = 0,
 		Fields = 1,
 		StoredFilters = 2,
 		FilterCondition = 4,
@@ -316,6 +318,7 @@ namespace Janus.Windows.TimeLine
 
 	internal enum RowType
 	{
+		None = -1,
 		SourceRow = 0,
 		Group = 1,
 		Record = 2

@@ -221,9 +221,9 @@ namespace Janus.Windows.TimeLine
 				if (!Enum.IsDefined(typeof(GroupInterval), value))
 					throw new InvalidEnumArgumentException();
 
-				// Minutes is stored as Value, so reading the property back after setting Minutes
+				// Minute is stored as Value, so reading the property back after setting Minute
 				// returns Value.
-				if (value == GroupInterval.Minutes)
+				if (value == GroupInterval.Minute)
 					value = GroupInterval.Value;
 
 				if (value != defaultGroupInterval)

@@ -139,7 +139,7 @@ namespace Janus.Windows.TimeLine.Internal
 			// ends there.
 			get 
 			{ 
-				if (this.Type == RowType.Tree) 
+				if (this.Type == RowType.SourceRow) 
 					return (TimeLine) parent; 
 				if (this.parent == null)
 					return (TimeLine) parent; 
@@ -154,7 +154,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			// Only the Tree row stores a non-RowNode parent; every other row casts parent to
 			// RowNode.
-			get { return this.Type == RowType.Tree ? null : (RowNode) this.parent; }
+			get { return this.Type == RowType.SourceRow ? null : (RowNode) this.parent; }
 		}
 		
 		/// <summary>
@@ -162,7 +162,7 @@ namespace Janus.Windows.TimeLine.Internal
 		/// </summary>
 		public RowNodeCollection ChildNodes
 		{
-			get { return this.Type == RowType.Tree ? null : ((RowNode) this.parent).children; }
+			get { return this.Type == RowType.SourceRow ? null : ((RowNode) this.parent).children; }
 		}
 
 		public int Index
