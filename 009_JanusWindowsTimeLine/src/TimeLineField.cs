@@ -221,9 +221,9 @@ namespace Janus.Windows.TimeLine
 				if (!Enum.IsDefined(typeof(GroupInterval), value))
 					throw new InvalidEnumArgumentException();
 
-				// Minute is stored as Value, so reading the property back after setting Minute
+				// Minutes is stored as Value, so reading the property back after setting Minutes
 				// returns Value.
-				if (value == GroupInterval.Minute)
+				if (value == GroupInterval.Minutes)
 					value = GroupInterval.Value;
 
 				if (value != defaultGroupInterval)
