@@ -42,7 +42,7 @@ namespace Janus.Windows.Schedule
 				// their own index and built-in image.
 				if (this.appointment.IsRecurring)
 				{
-					if (this.appointment.aix == RecurrenceState.Exception)
+					if (this.appointment.recurrenceState == RecurrenceState.Exception)
 					{
 						int imageIndex = this.schedule.RecurrenceExceptionImageIndex;
 						if (imageIndex == -2)
@@ -860,8 +860,8 @@ namespace Janus.Windows.Schedule
 					this.timeBarRectangle.Y += 5;
 					this.timeBarRectangle.Height -= 10;
 				}
-				int num = (int) this.appointment.a(this.date).TotalMinutes;
-				int num2 = (int) this.appointment.b(this.date).TotalMinutes;
+				int num = (int) this.appointment.GetStartTimeOfDay(this.date).TotalMinutes;
+				int num2 = (int) this.appointment.GetDurationOnDay(this.date).TotalMinutes;
 				graph.FillRectangle(this.GetScheduleBackBrush(), this.timeBarRectangle);
 				int num3 = (int) (this.dayEnd.TotalMinutes - this.dayStart.TotalMinutes);
 				int num4 = (int) (num - this.dayStart.TotalMinutes);
@@ -1846,13 +1846,13 @@ namespace Janus.Windows.Schedule
 			string str2;
 			if (this.schedule.TimeFormat == TimeFormat.TwentyFourHours)
 			{
-				str = this.appointment.akd.ToString("HH:mm");
-				str2 = str + " - " + this.appointment.akb.ToString("HH:mm");
+				str = this.appointment.startTime.ToString("HH:mm");
+				str2 = str + " - " + this.appointment.endTime.ToString("HH:mm");
 			}
 			else
 			{
-				str = this.appointment.akd.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
-				str2 = str + " " + this.appointment.akb.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
+				str = this.appointment.startTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
+				str2 = str + " " + this.appointment.endTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
 			}
 			Font font = fStyle.bai(this.TextFont);
 			int width = (int) graph.MeasureString(str2, font, 0, format).Width;
@@ -1891,8 +1891,8 @@ namespace Janus.Windows.Schedule
 			StringFormat format = new StringFormat();
 			format.FormatFlags |= StringFormatFlags.NoWrap | StringFormatFlags.MeasureTrailingSpaces;
 			Rectangle rectangle = Rectangle.Empty;
-			string str = this.appointment.akd.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
-			string str2 = str + "-" + this.appointment.akb.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
+			string str = this.appointment.startTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
+			string str2 = str + "-" + this.appointment.endTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
 			int width = (int) graph.MeasureString(str2, this.TextFont, 0, format).Width;
 			if ((this.Bounds.Width - width) < 50)
 			{
@@ -1991,7 +1991,7 @@ namespace Janus.Windows.Schedule
 			{
 				// Passes this renderer to the schedule's a method together with the appointment's
 				// ajm value.
-				this.schedule.a(this, this.appointment.ajm);
+				this.schedule.a(this, this.appointment.text);
 			}
 		}
 

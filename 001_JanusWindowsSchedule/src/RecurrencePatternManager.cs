@@ -543,7 +543,7 @@ namespace Janus.Windows.Schedule
                     RecurrenceException e = pattern.Exceptions[tempDate];
                     if (e == null)
                     {
-                        ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
+                        ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
                         appointments.Add(occurrence);
                     }
                 }
@@ -564,7 +564,7 @@ namespace Janus.Windows.Schedule
                     RecurrenceException e = pattern.Exceptions[tempDate];
                     if (e == null)
                     {
-                        ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
+                        ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
                         appointments.Add(occurrence);
                     }
                 }
@@ -600,7 +600,7 @@ namespace Janus.Windows.Schedule
                             RecurrenceException e = pattern.Exceptions[tempDate];
                             if (e == null)
                             {
-                                ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
+                                ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
                                 appointments.Add(occurrence);
                             }
                         }
@@ -667,7 +667,7 @@ namespace Janus.Windows.Schedule
                     RecurrenceException e = pattern.Exceptions[tempDate];
                     if (e == null)
                     {
-                        ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
+                        ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
                         appointments.Add(occurrence);
                     }
                 }
@@ -703,7 +703,7 @@ namespace Janus.Windows.Schedule
                                 RecurrenceException e = pattern.Exceptions[tempDate];
                                 if (e == null)
                                 {
-                                    ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
+                                    ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(tempDate.Add(pattern.StartTime), tempDate.Add(pattern.EndTime));
                                     appointments.Add(occurrence);
                                 }
                             }
@@ -787,7 +787,7 @@ namespace Janus.Windows.Schedule
                     {
                         DateTime stTime = tempDate.Add(pattern.StartTime);
                         // Ends at start plus Duration, where the other types use EndTime.
-                        ScheduleAppointment occurrence = pattern.MasterAppointment.OccuraneAppointment(
+                        ScheduleAppointment occurrence = pattern.MasterAppointment.Clone(
                             stTime, stTime.Add(pattern.Duration));
 
                         appointments.Add(occurrence);

@@ -156,7 +156,7 @@ namespace Janus.Windows.Schedule
         return this.snoozedDateTime;
       // An unsnoozed reminder fires reminderInterval before akd; for example a 15 minute lead on a
       // 9:00 value gives 8:45.
-      return this.appointment.akd - this.reminderInterval;
+      return this.appointment.startTime - this.reminderInterval;
     }
 
     /// <summary>
@@ -185,7 +185,7 @@ namespace Janus.Windows.Schedule
           return;
         // Handlers can veto the change before the field is touched.
         AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderEnabled, (object) value);
-        this.appointment.a(e);
+        this.appointment.GetStartTimeOfDay(e);
         if (e.Cancel)
           return;
         this.enabled = value;
@@ -193,12 +193,12 @@ namespace Janus.Windows.Schedule
         if (!value && this.appointment.IsRecurring)
           recurrenceDimension = this.ApplyToRecurrence();
         // Anything other than a single occurrence always reports the change for the whole series.
-        if (this.appointment.aix != RecurrenceState.Occurrence)
+        if (this.appointment.recurrenceState != RecurrenceState.Occurrence)
           recurrenceDimension = true;
         this.OnChanged(recurrenceDimension, false);
         // Turning the reminder on or off always clears any snooze.
         this.snoozed = false;
-        this.appointment.a(AppointmentChange.ReminderEnabled);
+        this.appointment.GetStartTimeOfDay(AppointmentChange.ReminderEnabled);
       }
     }
 
@@ -236,7 +236,7 @@ namespace Janus.Windows.Schedule
         if (this.reminderInterval == value)
           return;
         AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderInterval, (object) value);
-        this.appointment.a(e);
+        this.appointment.GetStartTimeOfDay(e);
         if (e.Cancel)
           return;
         // The value stored is the proposed value from the event args, not the value that was
@@ -244,7 +244,7 @@ namespace Janus.Windows.Schedule
         TimeSpan timeSpan = (TimeSpan) e.ProposedValue;
         this.reminderInterval = timeSpan;
         this.OnChanged(true, false);
-        this.appointment.a(AppointmentChange.ReminderInterval);
+        this.appointment.GetStartTimeOfDay(AppointmentChange.ReminderInterval);
       }
     }
   }

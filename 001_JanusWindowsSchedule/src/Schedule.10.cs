@@ -168,7 +168,7 @@ namespace Janus.Windows.Schedule
 									}
 									// Only masters are registered, so that exceptions can find
 									// them in the pass below.
-									if (appointment.aix == RecurrenceState.Master)
+									if (appointment.recurrenceState == RecurrenceState.Master)
 									{ RecurrenceAppointments.b(appointment);
 									}
 								}
@@ -202,10 +202,10 @@ namespace Janus.Windows.Schedule
 
 						// The row index is kept in f for this exception before it waits for the
 						// second pass.
-						if (appointment.aix == RecurrenceState.Exception)
+						if (appointment.recurrenceState == RecurrenceState.Exception)
 						{
 							// Store information about exceptions.
-							appointment.f = i;
+							appointment.dataRowIndex = i;
 							exceptions.Add(appointment);
 						}							
 					}
@@ -230,15 +230,15 @@ namespace Janus.Windows.Schedule
 								if (!master.RecurrencePattern.Exceptions.Contains(app.a()))
 									master.RecurrencePattern.Exceptions.a(app.a());
 
-								app.a(master);
+								app.GetStartTimeOfDay(master);
 								continue;
 							}
 						}
 
 						// An exception whose master cannot be found is turned into a plain
 						// appointment so it still shows.
-						app.a((RecurrenceException)null);
-						app.aix = RecurrenceState.NotRecurring;
+						app.GetStartTimeOfDay((RecurrenceException)null);
+						app.recurrenceState = RecurrenceState.NotRecurring;
 					}
 				}
 
@@ -278,26 +278,26 @@ namespace Janus.Windows.Schedule
 			
 			foreach (ScheduleAppointment app in this.allAppointments)
 			{
-				if (app.aix != RecurrenceState.Exception)
+				if (app.recurrenceState != RecurrenceState.Exception)
 				{
 					// Recurring appointments are added implicitely.
                     // We should set here the owner after the refresh/init
 					if (app.Schedule == null)
-						app.ajb = this;
+						app.schedule = this;
 
 					if (this.FilterConditionApplied != null)
 					{
 						if (this.FilterConditionApplied.a(app))
 						{
 							this.appointments.d(app);
-							app.ajb = null;
+							app.schedule = null;
 						}
 					}
 					else
 					{
 						// Missing condition - so simple add
 						this.appointments.d(app);
-						app.ajb = null;
+						app.schedule = null;
 					}
 				}
 			}
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.Schedule
 					{
 						this.currentAppointment = null;
 					}
-					app.aiv = false;
+					app.selected = false;
 					selectedAppointments.Remove(app);
 				}
 			}

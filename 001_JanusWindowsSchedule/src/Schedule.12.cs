@@ -456,15 +456,15 @@ namespace Janus.Windows.Schedule
 						{
 							// akc is switched to the target owner while a() runs. It is then
 							// restored and the owner is set through the Owner property.
-							object lastOwner = sa.akc;
-							sa.akc = csa.Value;
-							sa.a(date, value2, csa.Value);
+							object lastOwner = sa.customObject;
+							sa.customObject = csa.Value;
+							sa.InitializerDate(date, value2, csa.Value);
 							if (sa.DataRow != null)
 							{
-								sa.akc = lastOwner;
+								sa.customObject = lastOwner;
 								sa.Owner = csa.Value;
 							}
-							if (!csa.a(sa.akc))
+							if (!csa.a(sa.customObject))
 							{
 								appointmentsLayoutDirty = true;
 							}
@@ -474,10 +474,10 @@ namespace Janus.Windows.Schedule
 							sa.Move(date, value2);
 						}
 						// A change is recorded only when akd differs from the new start.
-						if (sa.akd != date)
+						if (sa.startTime != date)
 						{
 							sa.c(true);
-							this.a(sa.ajk, sa, EditType.Change);
+							this.a(sa.appointmentCollection, sa, EditType.Change);
 						}
 					}
 				}
@@ -485,7 +485,7 @@ namespace Janus.Windows.Schedule
 				{
 					// A cancelled drop still flags the appointment and records a change edit.
 					sa.c(true);
-					this.a(sa.ajk, sa, EditType.Change);
+					this.a(sa.appointmentCollection, sa, EditType.Change);
 				}
 				this.appointmentsLayoutDirty = true;
 			}
@@ -530,13 +530,13 @@ namespace Janus.Windows.Schedule
 						this.selectedAppointments.a();
 						foreach (ScheduleAppointment sa in this.draggedAppointments)
 						{
-							sa.a(sa.aiu.StartTime, sa.aiu.EndTime, sa.aiu.Owner);
+							sa.InitializerDate(sa.sourceAppointment.StartTime, sa.sourceAppointment.EndTime, sa.sourceAppointment.Owner);
 							this.appointments.Remove(sa);
 							if (sa == this.draggedAppointment)
 							{
-								this.draggedAppointment = sa.aiu;
+								this.draggedAppointment = sa.sourceAppointment;
 							}
-							this.selectedAppointments.Add(sa.aiu);
+							this.selectedAppointments.Add(sa.sourceAppointment);
 						}
 						this.agh = true;
 						this.aaw = false;
@@ -664,7 +664,7 @@ namespace Janus.Windows.Schedule
 							ScheduleAppointment sa = this.draggedAppointment;
 							sa.StartTime = sda.a().AddHours(this.DayStartHour);
 						}
-						else if (this.draggedAppointment.akd != sda.a() || this.draggedAppointment.ajo.TotalHours < 24)
+						else if (this.draggedAppointment.startTime != sda.a() || this.draggedAppointment.duration.TotalHours < 24)
 						{
 							// Each dragged appointment keeps its day offset from abp, and its
 							// length in days is rounded up, so 1.5 days becomes 2. No move happens
@@ -674,12 +674,12 @@ namespace Janus.Windows.Schedule
 							this.dragDate = sda.a().Date;
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
-								DateTime start = sa.ajv.Date;
-								TimeSpan ts = start.Subtract(this.draggedAppointment.ajv.Date);
+								DateTime start = sa.startTime.Date;
+								TimeSpan ts = start.Subtract(this.draggedAppointment.startTime.Date);
 								dif = (int)ts.TotalDays;
 								DateTime date = sda.a().AddDays(dif);
-								difd = (int)sa.ajo.TotalDays;
-								if (sa.ajo.TotalDays % 1 != 0)
+								difd = (int)sa.duration.TotalDays;
+								if (sa.duration.TotalDays % 1 != 0)
 									difd++;
 								DateTime d = date.AddDays(difd);
 								sa.Move(date, d);
@@ -714,7 +714,7 @@ namespace Janus.Windows.Schedule
 								if (cs.a(this.draggedAppointment.Owner))
 									this.draggedAppointment.StartTime = dsa.a();
 							}
-							else if (this.draggedAppointment.akd != dsa.a() || this.draggedAppointment.ajo.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
+							else if (this.draggedAppointment.startTime != dsa.a() || this.draggedAppointment.duration.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
 							{
 								int dif = 0;
 								int difd = 0;
@@ -723,14 +723,14 @@ namespace Janus.Windows.Schedule
 								foreach (ScheduleAppointment sa in this.selectedAppointments)
 								{
 
-									DateTime start = sa.ajv.Date;
-									TimeSpan ts = start.Subtract(this.draggedAppointment.ajv.Date);
+									DateTime start = sa.startTime.Date;
+									TimeSpan ts = start.Subtract(this.draggedAppointment.startTime.Date);
 									dif = (int)ts.TotalDays;
 									sa.Owner = cs.Value;
 
 									DateTime date = dsa.a().AddDays(dif);
-									difd = (int)sa.ajo.TotalDays;
-									if (sa.ajo.TotalDays % 1 != 0)
+									difd = (int)sa.duration.TotalDays;
+									if (sa.duration.TotalDays % 1 != 0)
 										difd++;
 									DateTime d = date.AddDays(difd);
 									sa.Move(date, d);
@@ -915,7 +915,7 @@ namespace Janus.Windows.Schedule
 						// when it did.
 						if (this.appointments.Contains(sa))
 						{
-							if (sa.ajo.TotalHours < 24)
+							if (sa.duration.TotalHours < 24)
 								this.EnsureVisible(this.selectionRange.Start);
 							this.editedAppointment = sa;
 							this.appointmentsLayoutDirty = true;
@@ -1263,28 +1263,28 @@ namespace Janus.Windows.Schedule
 								// While the all-day area is shown, an appointment whose ajx is 24
 								// hours or more gets a one-slot duration. If its ajo is also that
 								// long, it is placed at dt instead of being shifted by span.
-								if (sa.ajx.TotalHours >= 24 && this.ShowAllDayArea)
+								if (sa.duration.TotalHours >= 24 && this.ShowAllDayArea)
 								{
 									duration = new TimeSpan(0, this.minuteInterval, 0);
 								}
 								else
 								{
-									duration = sa.ajx;
+									duration = sa.duration;
 								}
-								if (sa.ajo.TotalHours >= 24 && this.ShowAllDayArea)
+								if (sa.duration.TotalHours >= 24 && this.ShowAllDayArea)
 								{
-									if (sa.ajx.TotalHours >= 24)
+									if (sa.duration.TotalHours >= 24)
 									{
-										sa.a(dt, duration, false);
+										sa.InitializerDate(dt, duration, false);
 									}
 									else
 									{
-										sa.a(tsa, duration, true);
+										sa.InitializerDate(tsa, duration, true);
 									}
 								}
 								else
 								{
-									sa.a(tsa, duration, false);
+									sa.InitializerDate(tsa, duration, false);
 								}
 							}
 							this.afw = true;

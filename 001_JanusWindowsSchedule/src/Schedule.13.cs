@@ -65,15 +65,15 @@ namespace Janus.Windows.Schedule
 
 					foreach (ScheduleAppointment copy in draggedAppointments)
 					{
-						copy.SetTimeSpan(copy.Original.StartTime,
-										copy.Original.EndTime,
-										copy.Original.Owner);
+						copy.InitializerDate(copy.sourceAppointment.StartTime,
+										copy.sourceAppointment.EndTime,
+										copy.sourceAppointment.Owner);
 						
 						appointmentList.Remove(copy);
 						if (copy == focusedAppointment)
-							focusedAppointment = copy.Original;
+							focusedAppointment = copy.sourceAppointment;
 
-						selection.Add(copy.Original);
+						selection.Add(copy.sourceAppointment);
 					}
 					isDragCopy = false;
 				}
@@ -181,12 +181,12 @@ namespace Janus.Windows.Schedule
 						foreach (ScheduleAppointment sa in draggedAppointments)
 						{
 							appointmentList.Remove(sa);
-							sa.Original.SetTimeSpan(sa.StartTime, sa.EndTime, sa.Owner);
+							sa.sourceAppointment.SetTimeSpan(sa.StartTime, sa.EndTime, sa.Owner);
 							
 							if (sa == focusedAppointment)
-								focusedAppointment = sa.Original;
+								focusedAppointment = sa.sourceAppointment;
 							
-							selection.Add(sa.Original);
+							selection.Add(sa.sourceAppointment);
 						}
 
 						
@@ -203,11 +203,11 @@ namespace Janus.Windows.Schedule
                         for (int i = 0; i < draggedAppointments.Count; ++i)
                         {
 							ScheduleAppointment sa = (ScheduleAppointment)draggedAppointments[i];
-							sa.SetTimeSpan(sa.Original.StartTime, sa.Original.EndTime, sa.Original.Owner);
+							sa.InitializerDate(sa.sourceAppointment.StartTime, sa.sourceAppointment.EndTime, sa.sourceAppointment.Owner);
 							
-							sa.Original.SetSelected(false);
+							sa.sourceAppointment.SetSelected(false);
 							
-							if (sa.Original == focusedAppointment)
+							if (sa.sourceAppointment == focusedAppointment)
 								focusedAppointment = sa;
 							
 							appointmentList.AddInternal(sa);

@@ -1097,7 +1097,7 @@ namespace Janus.Windows.Schedule
                 // dataItem and schedule are set only while the appointment is inserted, so insert
                 // handling can reach the row. AddAction marks this add as coming from the data
                 // source. Both fields are cleared again afterwards.
-                scheduleAppointment.dataItem = this.currencyManager.List[index];
+                scheduleAppointment.dataRow = this.currencyManager.List[index];
                 scheduleAppointment.schedule = this;
                 this.addAction = AddAction.DataSourceNotification;
                 if (index < this.dataAppointments.Count - 1) {
@@ -1108,7 +1108,7 @@ namespace Janus.Windows.Schedule
                     this.layoutDirty = true;
                     this.appointments.Add(scheduleAppointment);
                 }
-                scheduleAppointment.dataItem = null;
+                scheduleAppointment.dataRow = null;
                 scheduleAppointment.schedule = null;
             }
         }
@@ -1133,16 +1133,16 @@ namespace Janus.Windows.Schedule
                 this.handleListRemove = false;
                 try {
                     object obj;
-                    if (appointment.dataItem != null) {
-                        obj = appointment.dataItem;
+                    if (appointment.dataRow != null) {
+                        obj = appointment.dataRow;
                     }
                     else {
-                        obj = this.currencyManager.List[appointment.listIndex];
+                        obj = this.currencyManager.List[appointment.dataRowIndex];
                     }
                     if (obj is IEditableObject) {
                         ((IEditableObject)obj).BeginEdit();
                     }
-                    this.currencyManager.RemoveAt(appointment.listIndex);
+                    this.currencyManager.RemoveAt(appointment.dataRowIndex);
                     if (obj is IEditableObject) {
                         ((IEditableObject)obj).EndEdit();
                     }
@@ -1150,7 +1150,7 @@ namespace Janus.Windows.Schedule
                 catch {
                     this.handleListRemove = true;
                 }
-                appointment.listIndex = -1;
+                appointment.dataRowIndex = -1;
                 this.handleListRemove = true;
             }
         }
@@ -1270,12 +1270,12 @@ namespace Janus.Windows.Schedule
                     }
                     if (this.startField != null)
                     {
-                        appointment.dataItem = obj;
+                        appointment.dataRow = obj;
                         // An exception created here with no index takes the last row of the list
                         // as its position.
-                        if (appointment.listIndex < 0 && appointment.recurrenceState == RecurrenceState.Exception)
+                        if (appointment.dataRowIndex < 0 && appointment.recurrenceState == RecurrenceState.Exception)
                         {
-                            appointment.listIndex = this.currencyManager.List.Count - 1;
+                            appointment.dataRowIndex = this.currencyManager.List.Count - 1;
                         }
                         this.startField.SetValue(obj, appointment.StartTime);
                         if (this.endField != null)
@@ -1352,11 +1352,11 @@ namespace Janus.Windows.Schedule
             if (this.currencyManager != null) {
                 this.handleListChange = false;
                 object obj;
-                if (appointment.dataItem != null) {
-                    obj = appointment.dataItem;
+                if (appointment.dataRow != null) {
+                    obj = appointment.dataRow;
                 }
                 else {
-                    obj = this.currencyManager.List[appointment.listIndex];
+                    obj = this.currencyManager.List[appointment.dataRowIndex];
                 }
                 // BeginEdit/EndEdit and EndCurrentEdit run only when the appointment is not in its
                 // own edit. During an edit, committing is left to that edit.
@@ -1401,11 +1401,11 @@ namespace Janus.Windows.Schedule
             if (this.currencyManager != null) {
                 this.handleListChange = false;
                 object obj;
-                if (appointment.dataItem != null) {
-                    obj = appointment.dataItem;
+                if (appointment.dataRow != null) {
+                    obj = appointment.dataRow;
                 }
                 else {
-                    obj = this.currencyManager.List[appointment.listIndex];
+                    obj = this.currencyManager.List[appointment.dataRowIndex];
                 }
                 if (!appointment.IsEditing() && obj is IEditableObject) {
                     ((IEditableObject)obj).BeginEdit();

@@ -48,10 +48,10 @@ namespace Janus.Windows.Schedule
                     object view;
 
                     // Use the bound item of the appointment when it is known
-                    if (appointment.ajq != null)
-                        view = appointment.ajq;
+                    if (appointment.dataRow != null)
+                        view = appointment.dataRow;
                     else
-                        view = listManager.List[appointment.f];
+                        view = listManager.List[appointment.dataRowIndex];
 
                     // BeginEdit and EndEdit are called under the same condition, so an edit opened
                     // here is always closed here.
@@ -89,7 +89,7 @@ namespace Janus.Windows.Schedule
                         // The appointment is given this control as its Schedule before the filter
                         // is evaluated.
                         if (appointment.Schedule == null)
-                            appointment.ajb = this;
+                            appointment.schedule = this;
 
                         // An appointment that fails the filter is taken out of zb, and one that
                         // passes is put into zb when it is absent.
@@ -101,11 +101,11 @@ namespace Janus.Windows.Schedule
                             {
                                 // ajs is raised only while zb.a runs, and ajb is assigned again
                                 // afterwards.
-                                appointment.ajs = true;
+                                appointment.removingByFilter = true;
                                 appointments.a(appointment);
 
-                                appointment.ajb = this;
-                                appointment.ajs = false;
+                                appointment.schedule = this;
+                                appointment.removingByFilter = false;
                             }
                         }
                         else
@@ -113,7 +113,7 @@ namespace Janus.Windows.Schedule
                             if (!appointments.Contains(appointment))
                             {
                                 appointments.d(appointment);
-                                appointment.ajb = null;
+                                appointment.schedule = null;
                             }
                         }
                     }
@@ -137,7 +137,7 @@ namespace Janus.Windows.Schedule
             // This is a linear search by list position. The first match wins, and null means no
             // appointment has that position.
             foreach (ScheduleAppointment appointment in allAppointments)
-                if (appointment.f == listPosition)
+                if (appointment.dataRowIndex == listPosition)
                     return appointment;
 
             return null;
@@ -163,12 +163,12 @@ namespace Janus.Windows.Schedule
                 // The appointment's current values are the defaults. A field without a descriptor,
                 // or whose value is null or DBNull, keeps what the appointment already has. The
                 // owner is the exception: when ads is set, a null or DBNull value clears it.
-                object objOwner = updateAppointment.akc;
+                object objOwner = updateAppointment.customObject;
 
-                DateTime startTime = updateAppointment.akd;
-                DateTime endTime = updateAppointment.akb;
-                string subject = updateAppointment.ajm;
-                string description = updateAppointment.ajl;
+                DateTime startTime = updateAppointment.startTime;
+                DateTime endTime = updateAppointment.endTime;
+                string subject = updateAppointment.text;
+                string description = updateAppointment.description;
 
                 objStart = startTimeProperty.GetValue(listManager.List[listPosition]);
                 // The start property must hold a DateTime, null or DBNull, because any other type
@@ -253,17 +253,17 @@ namespace Janus.Windows.Schedule
                 if (FilterConditionApplied != null)
                 {
                     if (updateAppointment.Schedule == null)
-                        updateAppointment.ajb = this;
+                        updateAppointment.schedule = this;
 
                     if (!FilterConditionApplied.a(updateAppointment))
                     {
                         if (appointments.Contains(updateAppointment))
                         {
-                            updateAppointment.ajs = true;
+                            updateAppointment.removingByFilter = true;
                             appointments.a(updateAppointment);
 
-                            updateAppointment.ajb = this;
-                            updateAppointment.ajs = false;
+                            updateAppointment.schedule = this;
+                            updateAppointment.removingByFilter = false;
                         }
                     }
                     else
@@ -271,7 +271,7 @@ namespace Janus.Windows.Schedule
                         if (!appointments.Contains(updateAppointment))
                         {
                             appointments.d(updateAppointment);
-                            updateAppointment.ajb = null;
+                            updateAppointment.schedule = null;
                         }
                     }
                 }

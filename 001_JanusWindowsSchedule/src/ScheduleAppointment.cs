@@ -23,6 +23,7 @@ namespace Janus.Windows.Schedule
 		internal bool disableOccurrenceReminder;
 
 		internal ScheduleAppointment sourceAppointment = null;
+		internal bool removingByFilter;
 		internal bool selected = false;
 		private ScheduleFormatStyle formatStyle = null;
 		internal RecurrenceState recurrenceState = RecurrenceState.NotRecurring;

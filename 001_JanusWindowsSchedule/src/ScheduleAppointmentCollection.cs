@@ -35,10 +35,10 @@ namespace Janus.Windows.Schedule
 			while (apropertyvalue != null)
 			{
 				ScheduleAppointment scheduleappointment = new ScheduleAppointment();
-				scheduleappointment.ajk = this;
+				scheduleappointment.appointmentCollection = this;
 				// f is set from items.Count before the Add, so it equals the appointment's
 				// position in items.
-				scheduleappointment.f = items.Count;
+				scheduleappointment.dataRowIndex = items.Count;
 				items.Add(scheduleappointment);
 				i++;
 				schedule.a(this, scheduleappointment, EditType.Add);
@@ -111,7 +111,7 @@ namespace Janus.Windows.Schedule
 			// gaps even when Exception entries are skipped. Deserialize relies on that.
 			foreach (ScheduleAppointment scheduleappointment in items)
 			{
-				if (scheduleappointment.aix != RecurrenceState.Exception)
+				if (scheduleappointment.recurrenceState != RecurrenceState.Exception)
 				{
 					info.AddValue("ScheduleAppointment" + i, scheduleappointment);
 					i++;
@@ -122,10 +122,10 @@ namespace Janus.Windows.Schedule
 		{
 			if (items.Contains(scheduleappointment))
 			{
-				int i = scheduleappointment.g;
+				int i = scheduleappointment.index;
 				if (!notifySchedule)
 				{
-					i = scheduleappointment.f;
+					i = scheduleappointment.dataRowIndex;
 				}
 				// Entries after the removed one move one place to the front, so their stored index
 				// is lowered to keep matching their position in items. Which field is used depends
@@ -134,24 +134,24 @@ namespace Janus.Windows.Schedule
 				{
 					if (notifySchedule)
 					{
-						((ScheduleAppointment)items[j]).g--;
+						((ScheduleAppointment)items[j]).index--;
 					}
 					else
 					{
-						((ScheduleAppointment)items[j]).f--;
+						((ScheduleAppointment)items[j]).dataRowIndex--;
 					}
 				}
-				scheduleappointment.ajk = null;
-				scheduleappointment.ajb = null;
+				scheduleappointment.appointmentCollection = null;
+				scheduleappointment.schedule = null;
 				items.Remove(scheduleappointment);
 				sortedItems.Remove(scheduleappointment);
 				if (notifySchedule)
 				{
-					scheduleappointment.g = -1;
+					scheduleappointment.index = -1;
 				}
 				else
 				{
-					scheduleappointment.f = -1;
+					scheduleappointment.dataRowIndex = -1;
 				}
 			}
 		}
@@ -162,15 +162,15 @@ namespace Janus.Windows.Schedule
 			for (int i = 0; i < items.Count; i--, i++)
 			{
 				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
-				scheduleappointment.ajk = null;
-				scheduleappointment.ajb = null;
+				scheduleappointment.appointmentCollection = null;
+				scheduleappointment.schedule = null;
 				if (notifySchedule)
 				{
-					scheduleappointment.g = -1;
+					scheduleappointment.index = -1;
 				}
 				else
 				{
-					scheduleappointment.f = -1;
+					scheduleappointment.dataRowIndex = -1;
 				}
 				items.Remove(scheduleappointment);
 			}
@@ -205,10 +205,10 @@ namespace Janus.Windows.Schedule
 			// without checking membership first.
 			if (!notifySchedule || (schedule.z(appointment) && items.Contains(appointment)))
 			{
-				int i = appointment.g;
+				int i = appointment.index;
 				if (!notifySchedule)
 				{
-					i = appointment.f;
+					i = appointment.dataRowIndex;
 				}
 				// Entries after the removed one have their stored position lowered by one before
 				// the removal, so the values still match items afterwards.
@@ -216,20 +216,20 @@ namespace Janus.Windows.Schedule
 				{
 					if (notifySchedule)
 					{
-						((ScheduleAppointment)items[j]).g--;
+						((ScheduleAppointment)items[j]).index--;
 					}
 					else
 					{
-						((ScheduleAppointment)items[j]).f--;
+						((ScheduleAppointment)items[j]).dataRowIndex--;
 					}
 				}
 				items.Remove(appointment);
 				sortedItems.Remove(appointment);
-				appointment.ajk = null;
-				appointment.ajb = null;
+				appointment.appointmentCollection = null;
+				appointment.schedule = null;
 				if (notifySchedule)
 				{
-					appointment.g = -1;
+					appointment.index = -1;
 				}
 				this.InvalidateSchedule();
 				this.NotifyEdit(appointment, EditType.Remove);
@@ -277,7 +277,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (schedule.w(appointment))
 			{
-				appointment.ajk = this;
+				appointment.appointmentCollection = this;
 				int j;
 				// Existing entries from index onward move back one place, so their stored index is
 				// raised before the insertion.
@@ -285,11 +285,11 @@ namespace Janus.Windows.Schedule
 				{
 					if (notifySchedule)
 					{
-						((ScheduleAppointment)items[j]).g++;
+						((ScheduleAppointment)items[j]).index++;
 					}
 					else
 					{
-						((ScheduleAppointment)items[j]).f++;
+						((ScheduleAppointment)items[j]).dataRowIndex++;
 					}
 				}
 				// A zero duration is replaced by DefaultDuration before the appointment is placed
@@ -301,11 +301,11 @@ namespace Janus.Windows.Schedule
 				items.Insert(index, appointment);
 				if (notifySchedule)
 				{
-					appointment.g = index;
+					appointment.index = index;
 				}
 				else
 				{
-					appointment.f = index;
+					appointment.dataRowIndex = index;
 				}
 				schedule.u(appointment);
 				JNSR jnsr = new JNSR();
@@ -314,27 +314,27 @@ namespace Janus.Windows.Schedule
 		}
 		internal void InsertInternal(int i, ScheduleAppointment scheduleappointment)
 		{
-			scheduleappointment.ajk = this;
+			scheduleappointment.appointmentCollection = this;
 			int j;
 			for (j = i; j < items.Count; j++)
 			{
 				if (notifySchedule)
 				{
-					((ScheduleAppointment)items[j]).g++;
+					((ScheduleAppointment)items[j]).index++;
 				}
 				else
 				{
-					((ScheduleAppointment)items[j]).f++;
+					((ScheduleAppointment)items[j]).dataRowIndex++;
 				}
 			}
 			items.Insert(i, scheduleappointment);
 			if (notifySchedule)
 			{
-				scheduleappointment.g = i;
+				scheduleappointment.index = i;
 			}
 			else
 			{
-				scheduleappointment.f = i;
+				scheduleappointment.dataRowIndex = i;
 			}
 			JNSR jnsr = new JNSR();
 			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
@@ -782,7 +782,7 @@ namespace Janus.Windows.Schedule
 			{
 				// An appointment starting before or on the given time's date and ending at or
 				// after it counts, except when akb equals the time and EndTime differs from akd.
-				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == obj || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(obj)))) && !(scheduleappointment.akb == datetime && scheduleappointment.EndTime != scheduleappointment.akd))
+				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == obj || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(obj)))) && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
 				{
 					arraylist.Add(scheduleappointment);
 				}
@@ -796,7 +796,7 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.akb == datetime && scheduleappointment2.EndTime != scheduleappointment2.akd) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.akb == datetime && scheduleappointment3.EndTime != scheduleappointment3.akd) && schedule != null && schedule.j(scheduleappointment3))
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.j(scheduleappointment3))
 						{
 							arraylist.Add(scheduleappointment3);
 						}
@@ -817,7 +817,7 @@ namespace Janus.Windows.Schedule
 			ScheduleAppointmentOwner scheduleappointmentowner = null;
 			foreach (ScheduleAppointment scheduleappointment in sortedItems)
 			{
-				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && !(scheduleappointment.akb == datetime && scheduleappointment.EndTime != scheduleappointment.akd))
+				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
 				{
 					if (schedule.aad)
 					{
@@ -841,7 +841,7 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.akb == datetime && scheduleappointment2.EndTime != scheduleappointment2.akd))
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime))
 						{
 							if (schedule.aad)
 							{
@@ -896,14 +896,14 @@ namespace Janus.Windows.Schedule
 		{
 			if (!notifySchedule || schedule.w(scheduleappointment))
 			{
-				scheduleappointment.ajk = this;
+				scheduleappointment.appointmentCollection = this;
 				if (notifySchedule)
 				{
-					scheduleappointment.g = items.Count;
+					scheduleappointment.index = items.Count;
 				}
-				else if (scheduleappointment.f < 0)
+				else if (scheduleappointment.dataRowIndex < 0)
 				{
-					scheduleappointment.f = items.Count;
+					scheduleappointment.dataRowIndex = items.Count;
 				}
 				JNSR jnsr = new JNSR();
 				items.Add(scheduleappointment);
@@ -919,14 +919,14 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void AddWithoutValidation(ScheduleAppointment scheduleappointment)
 		{
-			scheduleappointment.ajk = this;
+			scheduleappointment.appointmentCollection = this;
 			if (notifySchedule)
 			{
-				scheduleappointment.g = items.Count;
+				scheduleappointment.index = items.Count;
 			}
-			else if (scheduleappointment.f < 0)
+			else if (scheduleappointment.dataRowIndex < 0)
 			{
-				scheduleappointment.f = items.Count;
+				scheduleappointment.dataRowIndex = items.Count;
 			}
 			items.Add(scheduleappointment);
 			JNSR jnsr = new JNSR();
@@ -984,10 +984,10 @@ namespace Janus.Windows.Schedule
 		{
 			// An appointment may belong to only one collection at a time. Adding it twice, here or
 			// elsewhere, throws before anything changes.
-			if (appointment.ajk != null)
+			if (appointment.appointmentCollection != null)
 			{
 				string shrt = "";
-				if (appointment.ajk == this)
+				if (appointment.appointmentCollection == this)
 				{
 					shrt = "Appointment is already in the same ScheduleAppointmentCollection.";
 				}
@@ -1008,10 +1008,10 @@ namespace Janus.Windows.Schedule
 					{
 						((System.ComponentModel.IEditableObject)appointment.DataRow).EndEdit();
 					}
-					appointment.ajb.acx = true;
-					appointment.a(false);
-					appointment.ajb = null;
-					appointment.ajq = null;
+					appointment.schedule.acx = true;
+					appointment.GetStartTimeOfDay(false);
+					appointment.schedule = null;
+					appointment.dataRow = null;
 				}
 				// DefaultDuration is applied only when the end time is also unset. An appointment
 				// given an end equal to its start keeps its zero length.
@@ -1019,14 +1019,14 @@ namespace Janus.Windows.Schedule
 				{
 					appointment.Duration = defaultDuration;
 				}
-				appointment.ajk = this;
+				appointment.appointmentCollection = this;
 				if (notifySchedule)
 				{
-					appointment.g = items.Count;
+					appointment.index = items.Count;
 				}
 				else
 				{
-					appointment.f = items.Count;
+					appointment.dataRowIndex = items.Count;
 				}
 				// items and sortedItems must always hold the same appointments. Every add, insert
 				// and remove changes both of them.
@@ -1046,10 +1046,10 @@ namespace Janus.Windows.Schedule
 				{
 					((System.ComponentModel.IEditableObject)appointment.DataRow).CancelEdit();
 				}
-				appointment.ajb.acx = true;
-				appointment.a(false);
-				appointment.ajb = null;
-				appointment.ajq = null;
+				appointment.schedule.acx = true;
+				appointment.GetStartTimeOfDay(false);
+				appointment.schedule = null;
+				appointment.dataRow = null;
 			}
 		}
 		/// <summary>
