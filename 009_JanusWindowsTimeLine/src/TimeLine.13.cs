@@ -392,7 +392,7 @@ namespace Janus.Windows.TimeLine
 					{
 						itemEditor = new InPlaceCellEditControl(this, editingItem, useDefaultMenu);
 						this.Controls.Add(itemEditor);
-						Rectangle textBounds = Utilities.ToRectangle(editingItem.akf);
+						Rectangle textBounds = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
 						int viewLeft = GetItemsAreaLeft(ClientRectangle.Left);
 						// The editor is clipped to the visible items area. Example: viewLeft 41, X
 						// 30 and Width 100 become X 41 and Width 89; it or iu is cleared on the
@@ -425,7 +425,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// Toggles blinkItem's state on each tick; the timer stops once the counter exceeds 4.
 				blinkItem.a(!blinkItem.a());
-				Invalidate(Utilities.ToRectangle(blinkItem.akf));
+				Invalidate(Utilities.ToRectangle(blinkItem.proposedLayoutRectangle));
 				blinkCount++;
 				if (blinkCount > 4)
 				{

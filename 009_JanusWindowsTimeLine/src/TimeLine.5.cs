@@ -315,14 +315,14 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void UpdateItemFromLayout(TimeLineItem item, JanusLayoutReader reader)
         {
-            object dataItem = listManager.List[item.ajl];
+            object dataItem = listManager.List[item.rowIndex];
             if (dataItem is IEditableObject)
             {
                 ((IEditableObject)dataItem).BeginEdit();
             }
-            a(dataItem, z(), item.StartTime, item.ajl);
-            a(dataItem, A(), item.EndTime, item.ajl);
-            a(dataItem, B(), item.Text, item.ajl);
+            a(dataItem, z(), item.StartTime, item.rowIndex);
+            a(dataItem, A(), item.EndTime, item.rowIndex);
+            a(dataItem, B(), item.Text, item.rowIndex);
             // fieldIndex counts every field in fields order, including fields with no stored value,
             // so each field keeps its numbered name. A null value leaves that field unchanged. For
             // example, if only fields 0 and 2 have stored values, those two are written and field
@@ -333,7 +333,7 @@ namespace Janus.Windows.TimeLine
                 object propertyValue = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + fieldIndex, field.Type, null);
                 if (propertyValue != null)
                 {
-                    a(dataItem, field.DataMember, propertyValue, item.ajl);
+                    a(dataItem, field.DataMember, propertyValue, item.rowIndex);
                 }
                 fieldIndex++;
             }
@@ -1020,10 +1020,10 @@ namespace Janus.Windows.TimeLine
                 // While handleItemDeleted is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
                 // The row is removed here instead, looked up by the list index held in ajl.
                 handleItemDeleted = false;
-                listManager.RemoveAt(item.ajl);
+                listManager.RemoveAt(item.rowIndex);
                 if (rowCache != null)
                 {
-                    RowNode row = rowCache.b(item.ajl);
+                    RowNode row = rowCache.b(item.rowIndex);
                     if (row != null)
                     {
                         rowCache.b(row);
@@ -1111,7 +1111,7 @@ namespace Janus.Windows.TimeLine
                 handleItemChanged = false;
                 if (rowCache != null)
                 {
-                    RowNode row = rowCache.a(item.ajm);
+                    RowNode row = rowCache.a(item.indexInCollection);
                     if (row != null && (!row.apw() || groups.Count <= 0))
                     {
                         row.apx();
@@ -1188,7 +1188,7 @@ namespace Janus.Windows.TimeLine
         {
             if (item != null && handleItemChanged)
             {
-                RefreshRow(item.ajm);
+                RefreshRow(item.indexInCollection);
                 K();
             }
         }
@@ -1320,8 +1320,8 @@ namespace Janus.Windows.TimeLine
                             // An index of -1 leaves the removed item with no list position. ajl is
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
                             // into the list.
-                            deletedItem.ajm = -1;
-                            deletedItem.ajl = -1;
+                            deletedItem.indexInCollection = -1;
+                            deletedItem.rowIndex = -1;
                             Q();
                             K();
                         }

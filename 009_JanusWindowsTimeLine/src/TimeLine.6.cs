@@ -974,7 +974,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item._index]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
                     if ((obj2 == null) || (obj2 == DBNull.Value))
                     {
                         return DateTime.MinValue;
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item._index]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
                     if ((obj2 == null) || (obj2 == DBNull.Value))
                     {
                         return DateTime.MinValue;
@@ -1040,7 +1040,7 @@ namespace Janus.Windows.TimeLine
                     if (!field.Equals(string.Empty))
                     {
                         PropertyDescriptor property = properties.Find(field, true);
-                        object obj2 = property.GetValue(this.currencyManager.List[item._index]);
+                        object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
                         return obj2.ToString();
                     }
                 }
@@ -1067,7 +1067,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item._index]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
                     return obj2.ToString();
                 }
                 return string.Empty;
@@ -1128,7 +1128,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="itemValue">Value of the member of the current item</param>
         internal void SetItemFieldValue(TimeLineItem item, string field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, field, itemValue, item._index);
+            this.SetItemValue(item.DataRow, field, itemValue, item.rowIndex);
         }
 
         /// <summary>
@@ -1139,12 +1139,12 @@ namespace Janus.Windows.TimeLine
         /// <param name="itemValue">Value of the member of the current item</param>
         internal void SetItemFieldValue(TimeLineItem item, int field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, this.fields[field].DataMember, itemValue, item._index);
+            this.SetItemValue(item.DataRow, this.fields[field].DataMember, itemValue, item.rowIndex);
         }
 
         internal void SetItemFieldValue(TimeLineItem item, TimeLineField field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, field.DataMember, itemValue, item._index);
+            this.SetItemValue(item.DataRow, field.DataMember, itemValue, item.rowIndex);
         }
 
         /// <summary>
@@ -1200,7 +1200,7 @@ namespace Janus.Windows.TimeLine
                         PropertyDescriptor property = props.Find(field.DataMember, true);
                         if (property != null)
                         {
-                            object obj2 = property.GetValue(this.currencyManager.List[item._index]);
+                            object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
                             return obj2;
                         }
                         else

@@ -1207,7 +1207,7 @@ namespace Janus.Windows.TimeLine
 
 			if (ad() != null && itemEditor != null)
 			{
-				Rectangle rectangle1 = Utilities.ToRectangle(editingItem.akf);
+				Rectangle rectangle1 = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
 				// The editor's left edge may not enter the row header indent for its level. it and
 				// iu record whether the left or right edge was cut.
 				int num3 = ClientRectangle.Left + groupIndent * editingItem.a() + 1;

@@ -235,7 +235,7 @@ namespace Janus.Windows.TimeLine
 						this.layoutItems.d(timeLineItem);
 					}
 					this.InvalidateItems();
-					timeLineItem.ajl = -1;
+					timeLineItem.rowIndex = -1;
 					break;
 				case EditType.Clear:
 					this.p((TimeLineItem)null);
@@ -561,7 +561,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// Cached item rectangles shift by the same offset, so they keep
 							// matching the rows without a new layout pass.
-							item.akf.Y += offset;
+							item.proposedLayoutRectangle.Y += offset;
 						}
 					}
 					this.Invalidate();
@@ -729,7 +729,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// An item starting exactly at dateVisibleFirst is skipped if it is the
 							// firstIndex item or its d() is at or past lastIndex.
-							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() >= lastIndex)))
+							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.rowIndex == firstIndex || itemTemp.d() >= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime < itemTemp.StartTime)
 								{
@@ -748,7 +748,7 @@ namespace Janus.Windows.TimeLine
 					// Update processes the pending paint before akf's location is read for the
 					// area lookup.
 					this.Update();
-					this.focusedRow = this.GetAreaAt((int)this.focusedItem.akf.Location.X, (int)this.focusedItem.akf.Location.Y);
+					this.focusedRow = this.GetAreaAt((int)this.focusedItem.proposedLayoutRectangle.Location.X, (int)this.focusedItem.proposedLayoutRectangle.Location.Y);
 				}
 				else
 				{
@@ -822,7 +822,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// Same tie rule as FindPreviousItem, but with d() at or before
 							// lastIndex.
-							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ajl == firstIndex || itemTemp.d() <= lastIndex)))
+							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.rowIndex == firstIndex || itemTemp.d() <= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime > itemTemp.StartTime)
 								{
@@ -839,7 +839,7 @@ namespace Janus.Windows.TimeLine
 					this.q(this.focusedItem);
 					this.EnsureVisible(this.focusedItem);
 					this.Update();
-					this.focusedRow = this.GetAreaAt((int)this.focusedItem.akf.Location.X, (int)this.focusedItem.akf.Location.Y);
+					this.focusedRow = this.GetAreaAt((int)this.focusedItem.proposedLayoutRectangle.Location.X, (int)this.focusedItem.proposedLayoutRectangle.Location.Y);
 				}
 				else
 				{

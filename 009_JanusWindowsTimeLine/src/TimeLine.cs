@@ -1095,7 +1095,7 @@ namespace Janus.Windows.TimeLine
             // With an item focused but no row, the row is looked up from the top-left corner of
             // the item's bounds. If none is found, no key is handled.
             if (this.focusedRow == null && this.focusedItem != null)
-                this.focusedRow = a(focusedItem.akf.Location.X, focusedItem.akf.Location.Y);
+                this.focusedRow = a(focusedItem.proposedLayoutRectangle.Location.X, focusedItem.proposedLayoutRectangle.Location.Y);
 
             if (this.focusedRow == null)
                 return;
@@ -1179,7 +1179,7 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.a(trTarget, this.focusedItem.StartTime, this.focusedItem.ajl,
+                        this.a(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
                             this.focusedItem.d());
                     }
                     break;
@@ -1230,7 +1230,7 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.b(trTarget, this.focusedItem.StartTime, this.focusedItem.ajl,
+                        this.b(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
                             this.focusedItem.d());
                     }
                     break;
@@ -1439,7 +1439,7 @@ namespace Janus.Windows.TimeLine
                         this.itemEditor = new InPlaceCellEditControl(this, this.editingItem, this.useDefaultMenu);
                         this.Controls.Add(itemEditor);
 
-                        Rectangle rect = this.editingItem.akf;
+                        Rectangle rect = this.editingItem.proposedLayoutRectangle;
                         rect = RectangleHelper.a(rect);
                         // The editor is clipped to the client area. Example: a left gutter of 50
                         // and an item starting at 20 give a delta of 30, so the width shrinks by

@@ -180,6 +180,10 @@ namespace Janus.Windows.TimeLine
         private object tag = null;
         internal int rowIndex = -1;
         internal int indexInCollection = -1;
+        /// <summary>
+        /// The item's position in a TimeLineItemCollection that is not the public Items (set by that collection).
+        /// </summary>
+        internal int ownerIndex = -1;
         private Image image = null;
         private int imageIndex = -1;
         private bool visible = true;

@@ -56,7 +56,7 @@ namespace Janus.Windows.TimeLine
 				// time.
 				this.InnerList.Add(item);
 
-				item.owner = this;
+				item.list = this;
 				// Here only ownerIndex is set, whichever isPublic is; index keeps the value it had
 				// when the item was constructed.
 				item.ownerIndex = index;
@@ -119,10 +119,10 @@ namespace Janus.Windows.TimeLine
 		{
 			// An item can belong to only one collection at a time. Adding a duplicate or an item
 			// owned elsewhere throws instead of being ignored.
-			if (item.owner != null)
+			if (item.list != null)
 			{
 				string s = "";
-				if (item.owner ==  this)
+				if (item.list ==  this)
 				{
 					s = "The item is already member of this collection.";
 				}
@@ -139,13 +139,13 @@ namespace Janus.Windows.TimeLine
 			if (!DoAllowUpdate(item))
 				return;
 
-			item.owner = this;
+			item.list = this;
 
 			// The position is set before List.Add, and OnInsertComplete then shifts every item at
 			// or past that position. For example, with 3 items the new item is set to 3, and the
 			// hook bumps it to 4 before it sets index back to 3.
 			if (isPublic)
-				item.index = this.List.Count;
+				item.indexInCollection = this.List.Count;
 			else
 				item.ownerIndex = this.List.Count;
 
@@ -198,10 +198,10 @@ namespace Janus.Windows.TimeLine
 		internal void InnerAdd(Janus.Windows.TimeLine.TimeLineItem item)
 		{
 			this.allowUpdate = false;
-			item.owner = this;
+			item.list = this;
 
 			if (isPublic)
-				item.index = this.List.Count;
+				item.indexInCollection = this.List.Count;
 			else
 				item.ownerIndex = this.List.Count;
 
@@ -221,13 +221,13 @@ namespace Janus.Windows.TimeLine
 			// An item that is not in the list is ignored quietly.
 			if (this.List.Contains(item))
 			{
-				item.owner = null;
+				item.list = null;
 
 				this.allowUpdate = false;
 				// The shift starts at the removed item's old position. Items before it keep their
 				// numbers, and each later item moves down by one; for example, removing index 1
 				// from 4 items renumbers positions 2 and 3 to 1 and 2.
-				int start = item.index;
+				int start = item.indexInCollection;
 				// This removes through InnerList, so OnRemoveComplete does not run; item.index is
 				// left at its old value.
 				this.InnerList.Remove(item);
@@ -238,7 +238,7 @@ namespace Janus.Windows.TimeLine
 				for (int i = start; i < this.List.Count; i++)
 				{
 					if (isPublic)
-						((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).index--;
+						((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).indexInCollection--;
 					else
 						((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).ownerIndex--;
 				}
@@ -266,17 +266,17 @@ namespace Janus.Windows.TimeLine
 		internal void DoSetDirtyProperty(Janus.Windows.TimeLine.TimeLineItem item, int index)
 		{
 			this.allowUpdate = false;
-			item.owner = this;
+			item.list = this;
 			for (int i = index; i < this.List.Count; i++)
 			{
 				if (isPublic)
-					((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).index++;
+					((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).indexInCollection++;
 				else
 					((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).ownerIndex++;
 			}
 
 			if (isPublic)
-				item.index = index;
+				item.indexInCollection = index;
 			else
 				item.ownerIndex = index;
 
@@ -317,8 +317,8 @@ namespace Janus.Windows.TimeLine
 		{
 			foreach (Janus.Windows.TimeLine.TimeLineItem item in this.List)
 			{
-				item.index = -1;
-				item.owner = null;
+				item.indexInCollection = -1;
+				item.list = null;
 			}
 
 			// Skipped when the clear comes from DoSetDirtyProperty, which sets allowUpdate to
@@ -358,8 +358,8 @@ namespace Janus.Windows.TimeLine
 				{
 					if (isPublic)
 					{
-						if (item.index >= index)
-							item.index++;
+						if (item.indexInCollection >= index)
+							item.indexInCollection++;
 					}
 					else
 					{
@@ -368,7 +368,7 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 
-				((Janus.Windows.TimeLine.TimeLineItem)value).index = index;
+				((Janus.Windows.TimeLine.TimeLineItem)value).indexInCollection = index;
 
 				DoSetDirty((Janus.Windows.TimeLine.TimeLineItem)value, EditType.Add);
 				if (isPublic)
@@ -390,13 +390,13 @@ namespace Janus.Windows.TimeLine
                 for (int i = index; i < this.List.Count; i++)
                 {
                     if (isPublic)
-                        ((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).index--;
+                        ((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).indexInCollection--;
                     else
                         ((Janus.Windows.TimeLine.TimeLineItem)this.List[i]).ownerIndex--;
                 }
 
-                ((Janus.Windows.TimeLine.TimeLineItem)value).owner = null;
-                ((Janus.Windows.TimeLine.TimeLineItem)value).index = -1;
+                ((Janus.Windows.TimeLine.TimeLineItem)value).list = null;
+                ((Janus.Windows.TimeLine.TimeLineItem)value).indexInCollection = -1;
 
 				// The item is unowned and its index is -1 before the control hears about the
 				// removal.

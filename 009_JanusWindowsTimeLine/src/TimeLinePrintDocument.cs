@@ -1156,7 +1156,7 @@ namespace Janus.Windows.TimeLine
         {
             foreach (TimeLineItem item in items)
             {
-                item.akf.Y -= rowsPerPage * rowHeight;
+                item.proposedLayoutRectangle.Y -= rowsPerPage * rowHeight;
             }
         }
 
@@ -1343,7 +1343,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (item.b())
                 {
-                    System.Drawing.Rectangle visibleBounds = System.Drawing.Rectangle.Intersect(bounds, Utilities.ToRectangle(item.akf));
+                    System.Drawing.Rectangle visibleBounds = System.Drawing.Rectangle.Intersect(bounds, Utilities.ToRectangle(item.proposedLayoutRectangle));
                     if (!visibleBounds.IsEmpty)
                     {
                         TimeLineFormatStyle style = itemStyle;
@@ -1399,7 +1399,7 @@ namespace Janus.Windows.TimeLine
                         timeLine.a(g, stringFormat, item, imageIndex, itemsLeft, style, itemBarStyle, bounds);
                         if (!grayShading)
                         {
-                            Utilities.DrawRectangleBorder(g, Pens.Black, Utilities.ToRectangle(item.akf));
+                            Utilities.DrawRectangleBorder(g, Pens.Black, Utilities.ToRectangle(item.proposedLayoutRectangle));
                         }
                         style.ResetCache();
                         itemBarStyle.ResetCache();

@@ -184,7 +184,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			foreach (RowNode node in this.innerList)
 			{
-				if(node.Record.ajm == index)
+				if(node.Record.indexInCollection == index)
 					return node;
 			}
 
@@ -359,7 +359,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			foreach (RowNode node in this.innerList)
 			{
-				if (node.Record.ajl == index)
+				if (node.Record.rowIndex == index)
 					return node;
 			}
 
