@@ -588,7 +588,7 @@ namespace Janus.Windows.Schedule
 			// Created lazily and kept until DisposeBrushes. The result may be null.
 			if (this.selectedBrush == null)
 			{
-				this.selectedBrush = this.schedule.SelectedFormatStyle.a(this.Bounds);
+				this.selectedBrush = this.schedule.SelectedFormatStyle.GetBackgroundBrush(this.Bounds);
 			}
 			//Can be null.
 			return this.selectedBrush;
@@ -596,7 +596,7 @@ namespace Janus.Windows.Schedule
 
 		public Brush GetBackgroundBrush(ScheduleFormatStyle fStyle, Rectangle bounds)
 		{
-			return fStyle.a(bounds);
+			return fStyle.GetBackgroundBrush(bounds);
 		}
 
 		/// <summary>
@@ -631,7 +631,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (condition.AllowMerge)
 					{
-						fStyle2 = fStyle2.b(condition.FormatStyle);
+						fStyle2 = fStyle2.Intersect(condition.FormatStyle);
 						if(condition.ImageIndex1 != -1){
 							iIndex1 = condition.ImageIndex1;
 						}
@@ -647,7 +647,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						fStyle2 = fStyle1.b(condition.FormatStyle);
+						fStyle2 = fStyle1.Intersect(condition.FormatStyle);
 						if (condition.ImageIndex1 != -1)
 						{
 							iIndex1 = condition.ImageIndex1;
@@ -687,7 +687,7 @@ namespace Janus.Windows.Schedule
 			// The appointment's own style is applied last, so it overrides every format condition.
 			if (!this.appointment.FormatStyle.b())
 			{
-				fStyle1 = fStyle1.b(this.appointment.FormatStyle);
+				fStyle1 = fStyle1.Intersect(this.appointment.FormatStyle);
 			}
 			this.foreColor = fStyle1.ForeColor;
 			this.backColor = fStyle1.BackColor;
@@ -703,11 +703,11 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.schedule.ContainsFocus)
 				{
-					fStyle1 = fStyle1.b(this.schedule.SelectedFormatStyle);
+					fStyle1 = fStyle1.Intersect(this.schedule.SelectedFormatStyle);
 				}
 				else
 				{
-					fStyle1 = fStyle1.b(this.schedule.SelectedInactiveFormatStyle);
+					fStyle1 = fStyle1.Intersect(this.schedule.SelectedInactiveFormatStyle);
 				}
 			}
 
@@ -798,7 +798,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				int num23 = graph.MeasureString(prefix, fStyle1.bai(this.TextFont), 0, format).ToSize().Width;
+				int num23 = graph.MeasureString(prefix, fStyle1.GetFont(this.TextFont), 0, format).ToSize().Width;
 				if (num23 >= rectangle.Width)
 				{
 					this.textTruncated = true;
@@ -824,7 +824,7 @@ namespace Janus.Windows.Schedule
 				}
 				if (brush1 != null)
 				{
-					graph.DrawString(prefix, fStyle1.bai(this.TextFont), brush1, rectangle, format);
+					graph.DrawString(prefix, fStyle1.GetFont(this.TextFont), brush1, rectangle, format);
 				}
 			}
 			format.Dispose();
@@ -835,12 +835,12 @@ namespace Janus.Windows.Schedule
 				region2 = null;
 				graph.Clip = region;
 			}
-			fStyle1.baj();
+			fStyle1.DisposeResources();
 			if (this.InHeader || this.state == AppointmentState.Normal)
 			{
 				rectangle = this.DrawBorder(graph);
 			}
-			fStyle.baj();
+			fStyle.DisposeResources();
 		}
 
 		internal void DrawTimeBar(Graphics graph, Rectangle rectangle, Color color, bool fillBackground, Pen borderPen)
@@ -1447,7 +1447,7 @@ namespace Janus.Windows.Schedule
 				ScheduleFormatStyle style = new ScheduleFormatStyle(this.schedule.SelectedFormatStyle);
 				style.BackColor = backgroundColor;
 				style.BackgroundGradientMode = BackgroundGradientMode.Solid;
-				this.timeBarBrush = style.a(Rectangle.Empty);
+				this.timeBarBrush = style.GetBackgroundBrush(Rectangle.Empty);
 			}
 			return this.timeBarBrush;
 		}
@@ -1459,14 +1459,14 @@ namespace Janus.Windows.Schedule
 				ScheduleFormatStyle style = new ScheduleFormatStyle(this.schedule.SelectedFormatStyle);
 				style.BackColor = this.schedule.BackColor;
 				style.BackgroundGradientMode = BackgroundGradientMode.Solid;
-				this.scheduleBackBrush = style.a(Rectangle.Empty);
+				this.scheduleBackBrush = style.GetBackgroundBrush(Rectangle.Empty);
 			}
 			return this.scheduleBackBrush;
 		}
 
 		public Brush GetForeBrush(ScheduleFormatStyle fStyle)
 		{
-			return fStyle.a(this.schedule.ForeColor);
+			return fStyle.GetForeBrush(this.schedule.ForeColor);
 		}
 
 		private void DisposeBrushes()
@@ -1495,7 +1495,7 @@ namespace Janus.Windows.Schedule
 			// that style rather than disposed here.
 			if (this.selectedBrush != null)
 			{
-				this.schedule.SelectedFormatStyle.baj();
+				this.schedule.SelectedFormatStyle.DisposeResources();
 				this.selectedBrush = null;
 			}
 		}
@@ -1854,7 +1854,7 @@ namespace Janus.Windows.Schedule
 				str = this.appointment.startTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
 				str2 = str + " " + this.appointment.endTime.ToString("t", CultureInfo.CurrentCulture.DateTimeFormat);
 			}
-			Font font = fStyle.bai(this.TextFont);
+			Font font = fStyle.GetFont(this.TextFont);
 			int width = (int) graph.MeasureString(str2, font, 0, format).Width;
 			Brush brush = this.GetForeBrush(fStyle);
 			// The string is drawn only if at least 50 px of the bounds remain for the text. The

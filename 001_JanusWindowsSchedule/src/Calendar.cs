@@ -1198,7 +1198,7 @@ namespace Janus.Windows.Schedule
 				this.bBackground = new SolidBrush(this.BackColor);
 
 				ScheduleFormatStyle usedStyle = new ScheduleFormatStyle(monthBackgroundStyle);
-				ScheduleFormatStyle alternatingStyle = usedStyle.CombineWith(alternatingMonthBackgroundStyle);
+				ScheduleFormatStyle alternatingStyle = usedStyle.Intersect(alternatingMonthBackgroundStyle);
 				ScheduleFormatStyle textStyle = new ScheduleFormatStyle(headersFormatStyle);
 				graphics.FillRectangle(this.bBackground, e.ClipRectangle);
 				
@@ -1266,7 +1266,7 @@ namespace Janus.Windows.Schedule
 								}
 								else
 								{
-									Brush brushBack = HeadersFormatStyle.GetBrush(currentMonth.HeaderBounds);
+									Brush brushBack = HeadersFormatStyle.GetBackgroundBrush(currentMonth.HeaderBounds);
 									Rectangle rcRectangle = currentMonth.HeaderBounds;
 									if (this.numCol > 1)
 									{
@@ -1275,7 +1275,7 @@ namespace Janus.Windows.Schedule
 											rcRectangle.X += 1;
 									}
 									graphics.FillRectangle(brushBack, rcRectangle);
-									HeadersFormatStyle.ReleaseBrushes();
+									HeadersFormatStyle.DisposeResources();
 								}
 							}
 							else if (this.setCheckOffice2003)
@@ -1306,9 +1306,9 @@ namespace Janus.Windows.Schedule
 				#region Libera recursos temporales.
 				this.ReleaseTemporalsDrawResources();
 
-				alternatingStyle.ReleaseBrushes();
-				usedStyle.ReleaseBrushes();
-				textStyle.ReleaseBrushes();
+				alternatingStyle.DisposeResources();
+				usedStyle.DisposeResources();
+				textStyle.DisposeResources();
 				#endregion
 			}
 			catch (Exception)
@@ -1323,8 +1323,8 @@ namespace Janus.Windows.Schedule
 		{
 			rc.Inflate(1, 0);
 			if (month.Index % 2 != 0)
-				return alternatingStyle.GetBrush(rc);
-			return normalStyle.GetBrush(rc);
+				return alternatingStyle.GetBackgroundBrush(rc);
+			return normalStyle.GetBackgroundBrush(rc);
 		}
 
 		private void ReleaseTemporalsDrawResources()
@@ -1457,15 +1457,15 @@ namespace Janus.Windows.Schedule
 			if (isSelected)
 			{
 				if (this.ContainsFocus || this.hideSelection == Janus.Windows.Schedule.HideSelection.Highlight)
-					return selectedFormatStyle.GetBrush(day.Bounds);
+					return selectedFormatStyle.GetBackgroundBrush(day.Bounds);
 				if (this.hideSelection == Janus.Windows.Schedule.HideSelection.HighlightInactive)
-					return inactiveFormatStyle.GetBrush(day.Bounds);
+					return inactiveFormatStyle.GetBackgroundBrush(day.Bounds);
 			}
 
 			if (day.IsTrailing)
-				return trailingFormatStyle.GetBrush(day.Bounds);
+				return trailingFormatStyle.GetBackgroundBrush(day.Bounds);
 			else
-				return normalFormatStyle.GetBrush(day.Bounds);
+				return normalFormatStyle.GetBackgroundBrush(day.Bounds);
 		}
 
 		private Font GetDayFont(
@@ -1513,15 +1513,15 @@ namespace Janus.Windows.Schedule
 			if (isSelected)
 			{
 				if (this.ContainsFocus || this.hideSelection == Janus.Windows.Schedule.HideSelection.Highlight)
-					return selectedFormatStyle.GetBrush(this.ForeColor);
+					return selectedFormatStyle.GetBackgroundBrush(this.ForeColor);
 				if (this.hideSelection == Janus.Windows.Schedule.HideSelection.HighlightInactive)
-					return inactiveFormatStyle.GetBrush(this.ForeColor);
+					return inactiveFormatStyle.GetBackgroundBrush(this.ForeColor);
 			}
 
 			if (day.IsTrailing)
-				return trailingFormatStyle.GetBrush(this.ForeColor);
+				return trailingFormatStyle.GetBackgroundBrush(this.ForeColor);
 			else
-				return normalFormatStyle.GetBrush(this.ForeColor);
+				return normalFormatStyle.GetBackgroundBrush(this.ForeColor);
 		}
 
 		/// <summary>
@@ -1545,15 +1545,15 @@ namespace Janus.Windows.Schedule
 
 			ScheduleFormatStyle daysStyle = new ScheduleFormatStyle(daysFormatStyle);
 			if (month.Index % 2 != 0)
-				daysStyle = daysStyle.CombineWith(alternatingMonthDaysFormatStyle);
-			ScheduleFormatStyle selectedStyle = daysStyle.CombineWith(selectedDayFormatStyle);
-			ScheduleFormatStyle inactiveStyle = daysStyle.CombineWith(selectedInactiveFormatStyle);
-			ScheduleFormatStyle trailingStyle = daysStyle.CombineWith(trailingDayFormatStyle);
-			ScheduleFormatStyle usedStyleLight = daysStyle.CombineWith(daysHeadersFormatStyle);
+				daysStyle = daysStyle.Intersect(alternatingMonthDaysFormatStyle);
+			ScheduleFormatStyle selectedStyle = daysStyle.Intersect(selectedDayFormatStyle);
+			ScheduleFormatStyle inactiveStyle = daysStyle.Intersect(selectedInactiveFormatStyle);
+			ScheduleFormatStyle trailingStyle = daysStyle.Intersect(trailingDayFormatStyle);
+			ScheduleFormatStyle usedStyleLight = daysStyle.Intersect(daysHeadersFormatStyle);
 
             this.pen = new Pen(System.Windows.Forms.ControlPaint.Dark(this.HeadersFormatStyle.BackColor,0f));
 			System.Globalization.DateTimeFormatInfo currentInfo =  System.Globalization.DateTimeFormatInfo.CurrentInfo;
-			this.bBackgroundColor = usedStyleLight.GetBrush(this.ForeColor);
+			this.bBackgroundColor = usedStyleLight.GetBackgroundBrush(this.ForeColor);
 
 			// The font used to the week name.
 			Font fontUsed = usedStyleLight.GetFont(this.Font);
@@ -1567,7 +1567,7 @@ namespace Janus.Windows.Schedule
 				rc = day.Bounds;
 				rc.Height = rc.Height - 1;
 				graphics.DrawLine(this.pen, rc.Left,rc.Bottom,rc.Right,rc.Bottom);
-			    brush = usedStyleLight.GetBrush(rc);
+			    brush = usedStyleLight.GetBackgroundBrush(rc);
 				if (brush != null)
 					graphics.FillRectangle(brush, rc);
 
@@ -1691,10 +1691,10 @@ namespace Janus.Windows.Schedule
 			}
 
 			// Liberaciones de recursos y objetos temporales.
-			inactiveStyle.ReleaseBrushes();
-			selectedStyle.ReleaseBrushes();
-			daysStyle.ReleaseBrushes();
-			trailingStyle.ReleaseBrushes();
+			inactiveStyle.DisposeResources();
+			selectedStyle.DisposeResources();
+			daysStyle.DisposeResources();
+			trailingStyle.DisposeResources();
 			
 			this.pen.Dispose();
 			this.pen = null;
@@ -2040,12 +2040,12 @@ namespace Janus.Windows.Schedule
 
 		private void DrawHeaderBackground(Graphics graphics, Rectangle rc, ScheduleFormatStyle formatStyle, bool flat)
 		{
-			this.headerBackgroundView.Paint(graphics,rc,flat,false,this.headerAppearance,this.headersFormatStyle.BackColor,formatStyle.GetBrush(rc));
+			this.headerBackgroundView.Paint(graphics,rc,flat,false,this.headerAppearance,this.headersFormatStyle.BackColor,formatStyle.GetBackgroundBrush(rc));
 		}
 
 		private void DrawMonthHeader(Graphics g, CalendarMonth month, Rectangle rc, ScheduleFormatStyle fsUsed)
 		{
-			this.DrawHeaderText(g,month.Text,fsUsed.GetFont(this.HeaderFont),fsUsed.GetBrush(this.ForeColor),(RectangleF)rc,StringAlignment.Center,StringAlignment.Center);
+			this.DrawHeaderText(g,month.Text,fsUsed.GetFont(this.HeaderFont),fsUsed.GetBackgroundBrush(this.ForeColor),(RectangleF)rc,StringAlignment.Center,StringAlignment.Center);
 		}
 
 		#endregion

@@ -501,8 +501,8 @@ namespace Janus.Windows.Schedule
             {
                 ScheduleFormatStyle scheduleFormatStyle = (ScheduleFormatStyle)component;
                 // A format style gets a name only when it belongs to ownerSchedule.
-                if ((object)scheduleFormatStyle.amn == (object)ownerSchedule)
-                    str = scheduleFormatStyle.amo;
+                if ((object)scheduleFormatStyle.Schedule == (object)ownerSchedule)
+                    str = scheduleFormatStyle.Key;
             }
             return str;
         }

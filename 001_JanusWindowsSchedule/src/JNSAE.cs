@@ -445,7 +445,7 @@ namespace Janus.Windows.Schedule
                 {
                     e.Graphics.FillRectangle(brush, headerBackgroundBounds);
                 }
-                headerIndicatorsStyle.ResetCachedObjects();
+                headerIndicatorsStyle.DisposeResources();
             }
             else
             {
@@ -462,7 +462,7 @@ namespace Janus.Windows.Schedule
                 headerBackgroundBounds.Height += this.rowHeight;
             }
 
-            timeNavigatorStyle.ResetCachedObjects();
+            timeNavigatorStyle.DisposeResources();
 
             // Headers, separators and arrows are clipped to the area right of the time navigator.
             // The previous clip is put back before the appointment elements paint.
@@ -851,7 +851,7 @@ namespace Janus.Windows.Schedule
                     baseColor, brush);
                 this.scrollBarStyle1.a(formGraphics, drawBounds, foreColor, direction, false, false, true, 
                     this.schedule.HeaderAppearance);
-                headerStyle.ResetCachedObjects();
+                headerStyle.DisposeResources();
             }
             else
             {

@@ -253,7 +253,7 @@ namespace Janus.Windows.Schedule
 				{	if (dt.Month == ((DateTime) _selectedValue).Month 
 						&& dt.Year == ((DateTime) _selectedValue).Year) 
 					{ 
-						Brush bgB = _windowStyle._ForeColor(tmp);
+						Brush bgB = _windowStyle.GetForeBrush(tmp);
 						if (bgB != null)
 						{
 							g.FillRectangle(bgB,tmp);
@@ -279,7 +279,7 @@ namespace Janus.Windows.Schedule
 				JNSAD.DrawRectangle(g, penLine , base.ClientRectangle);
 			}
 			// Releases the fonts the style created while this paint was drawing.
-			_windowStyle._RemoveFonts();
+			_windowStyle.DisposeResources();
 		}
 
 		protected override void OnPaint(PaintEventArgs paint)

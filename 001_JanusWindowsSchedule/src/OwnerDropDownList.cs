@@ -464,7 +464,7 @@ namespace Janus.Windows.Schedule
         Rectangle rectangle = new Rectangle(clientRectangle.Left, num1, clientRectangle.Width, this.itemHeight);
         // Only the selected owner is drawn with the highlight brushes taken from the format style.
         if (this.selectedOwner != null && local == this.selectedOwner)
-          this.DrawItem(e.Graphics, rectangle, local, formatStyle.a(rectangle), formatStyle.a(SystemColors.HighlightText), format);
+          this.DrawItem(e.Graphics, rectangle, local, formatStyle.GetBackgroundBrush(rectangle), formatStyle.GetForeBrush(SystemColors.HighlightText), format);
         else
           this.DrawItem(e.Graphics, rectangle, local, back, foreBrush, format);
         num1 += this.itemHeight;
@@ -474,7 +474,7 @@ namespace Janus.Windows.Schedule
       back.Dispose();
       back = null;
       this.a(e.Graphics, this.schedule.aB());
-      this.formatStyle.baj();
+      this.formatStyle.DisposeResources();
     }
 
     private void DrawItem(Graphics g, Rectangle rect, ScheduleAppointmentOwner owner, Brush back, Brush foreBrush, StringFormat format)

@@ -311,7 +311,7 @@ namespace Janus.Windows.Schedule
 
 		private void OnFormatStyleChanged(ScheduleFormatStyle val)
 		{
-			this.aek = val.bai(this.DayFont);
+			this.aek = val.GetFont(this.DayFont);
 		}
 
 		internal void DrawAllDayEventSwitches() 
@@ -961,7 +961,7 @@ namespace Janus.Windows.Schedule
 			// laid over that extended area instead of rc alone.
 			rc.Y = ClientRectangle.Top;
 			rc.Height += headerHeight;
-			return e.a(rc);
+			return e.GetBackgroundBrush(rc);
 		}
 
 		internal Pen GetGridLinePen()
@@ -1030,7 +1030,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal Brush GetBrushForeColor(ScheduleFormatStyle e)
 		{
-			return e.a(this.ForeColor);
+			return e.GetForeBrush(this.ForeColor);
 		}
 
 		private void DisposeResources()

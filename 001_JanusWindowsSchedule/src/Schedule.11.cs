@@ -221,12 +221,12 @@ namespace Janus.Windows.Schedule
 				}
 			}
 
-			brush = style.GetBrush(area.Bounds);
+			brush = style.GetBackgroundBrush(area.Bounds);
 			if (brush != null)
 			{
 				grfx.FillRectangle(brush, area.Bounds);
 			}
-			style.EndPaint();
+			style.DisposeResources();
 		}
 
 		/// <summary>
@@ -399,10 +399,10 @@ namespace Janus.Windows.Schedule
 
 			}
 
-			printColors.EndPaint();
-			alternateYellow.EndPaint();
-			alternateGray.EndPaint();
-			mainItems.EndPaint();
+			printColors.DisposeResources();
+			alternateYellow.DisposeResources();
+			alternateGray.DisposeResources();
+			mainItems.DisposeResources();
 		}
 
 		/// <summary>
@@ -475,7 +475,7 @@ namespace Janus.Windows.Schedule
 							newStyle = newStyle.CreateNewStyle(monthArea.Start);
 						}
                         
-						brush = newStyle.GetBrush(monthBounds);
+						brush = newStyle.GetBackgroundBrush(monthBounds);
 						
 						if (brush != null)
 						    grfx.FillRectangle(brush, monthBounds);
@@ -531,7 +531,7 @@ namespace Janus.Windows.Schedule
 							// here. Active days use the brush owned by the style.
 							if (monthArea.IsActive)
 							{
-								brushForeColor = newStyle.GetBrush(this.ForeColor);
+								brushForeColor = newStyle.GetBackgroundBrush(this.ForeColor);
 								if (brushForeColor != null)
 									grfx.DrawString(
 									monthArea.DayText,
@@ -553,7 +553,7 @@ namespace Janus.Windows.Schedule
 							monthBounds.Y +=1;
 						}
 						
-						newStyle.EndPaint();
+						newStyle.DisposeResources();
 					}
 				}
 
@@ -1202,7 +1202,7 @@ namespace Janus.Windows.Schedule
 						command = command.CreateNewStyle(intervalRow.Start);
 					}
 
-					brushItems = command.GetBrush(bounds);
+					brushItems = command.GetBackgroundBrush(bounds);
 					
 					if (brushItems != null)
 					    grfx.FillRectangle(brushItems, bounds);
@@ -1210,7 +1210,7 @@ namespace Janus.Windows.Schedule
 					grfx.DrawLine(gridPen,bounds.Right -1, bounds.Top,bounds.Right -1 , bounds.Bottom ); 
 					grfx.DrawLine(gridPen,bounds.Left, bounds.Bottom -1, bounds.Right,bounds.Bottom -1); 
 					
-					command.EndPaint();
+					command.DisposeResources();
 				}
 			}
 
@@ -1237,7 +1237,7 @@ namespace Janus.Windows.Schedule
 				grfx.DrawLine(gridPen,appPos, this.ClientRectangle.Top,appPos , this.ClientRectangle.Bottom); 
 			}
 			if (command != null)
-				command.EndPaint();
+				command.DisposeResources();
 		}
 
 		/// <summary>

@@ -290,9 +290,9 @@ namespace Janus.Windows.Schedule
 		}
 		private void ChangeStyle(ScheduleFormatStyle fs, VisualStyle style)
 		{
-			if (fs.ang != style)
+			if (fs.visualStyle != style)
 			{
-				fs.a(style);
+				fs.ApplyVisualStyle(style);
 			}
 		}
 		internal override void InvalidateAreasStyle(ScheduleArea invalidArea)

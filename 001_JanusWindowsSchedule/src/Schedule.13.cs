@@ -731,14 +731,14 @@ namespace Janus.Windows.Schedule
 
 		internal void ResetLastStyles()
 		{
-			AllDayAreaBackgroundStyle.Update(this.VisualStyle);
-			WorkingHourBackgroundStyle.Update(this.VisualStyle);
-			HourBackgroundStyle.Update(this.VisualStyle);
-			SelectedFormatStyle.Update(this.VisualStyle);
-			SelectedInactiveFormatStyle.Update(this.VisualStyle);
-			AppointmentsFormatStyle.Update(this.VisualStyle);
-			TimeNavigatorFormatStyle.Update(this.VisualStyle);
-			HeadersFormatStyle.Update(this.VisualStyle);
+			AllDayAreaBackgroundStyle.ApplyVisualStyle(this.VisualStyle);
+			WorkingHourBackgroundStyle.ApplyVisualStyle(this.VisualStyle);
+			HourBackgroundStyle.ApplyVisualStyle(this.VisualStyle);
+			SelectedFormatStyle.ApplyVisualStyle(this.VisualStyle);
+			SelectedInactiveFormatStyle.ApplyVisualStyle(this.VisualStyle);
+			AppointmentsFormatStyle.ApplyVisualStyle(this.VisualStyle);
+			TimeNavigatorFormatStyle.ApplyVisualStyle(this.VisualStyle);
+			HeadersFormatStyle.ApplyVisualStyle(this.VisualStyle);
 		}
 
 		/// <summary>

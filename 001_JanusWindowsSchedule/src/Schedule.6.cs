@@ -246,24 +246,24 @@ namespace Janus.Windows.Schedule
                 scheduleFormatStyle = new ScheduleFormatStyle(this.monthFormatStyle);
                 if (calendarItem.GetDate().Month % 2 == 0)
                 {
-                    scheduleFormatStyle = scheduleFormatStyle.Combine(this.alternateMonthFormatStyle);
+                    scheduleFormatStyle = scheduleFormatStyle.Intersect(this.alternateMonthFormatStyle);
                 }
                 if (calendarItem.GetFormatStyle() != null)
                 {
-                    scheduleFormatStyle = scheduleFormatStyle.Combine(calendarItem.GetFormatStyle());
+                    scheduleFormatStyle = scheduleFormatStyle.Intersect(calendarItem.GetFormatStyle());
                 }
                 // The selected style is used while focused or when selection is never hidden. The
                 // inactive style is used only for HighlightInactive. Otherwise no selection style
                 // is added.
                 if (base.ContainsFocus || this.hideSelection == HideSelection.None)
                 {
-                    scheduleFormatStyle = scheduleFormatStyle.Combine(this.selectedFormatStyle);
+                    scheduleFormatStyle = scheduleFormatStyle.Intersect(this.selectedFormatStyle);
                 }
                 else
                 {
                     if (this.hideSelection == HideSelection.HighlightInactive)
                     {
-                        scheduleFormatStyle = scheduleFormatStyle.Combine(this.inactiveSelectedFormatStyle);
+                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.inactiveSelectedFormatStyle);
                     }
                 }
             }
@@ -272,13 +272,13 @@ namespace Janus.Windows.Schedule
                 scheduleFormatStyle = new ScheduleFormatStyle(this.captionFormatStyle);
                 if (base.ContainsFocus || this.hideSelection == HideSelection.None)
                 {
-                    scheduleFormatStyle = scheduleFormatStyle.Combine(this.selectedFormatStyle);
+                    scheduleFormatStyle = scheduleFormatStyle.Intersect(this.selectedFormatStyle);
                 }
                 else
                 {
                     if (this.hideSelection == HideSelection.HighlightInactive)
                     {
-                        scheduleFormatStyle = scheduleFormatStyle.Combine(this.inactiveSelectedFormatStyle);
+                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.inactiveSelectedFormatStyle);
                     }
                 }
             }
@@ -294,13 +294,13 @@ namespace Janus.Windows.Schedule
             {
                 graphics.FillRectangle(brush, bounds);
             }
-            brush2 = scheduleFormatStyle.GetForegroundBrush(this.ForeColor);
+            brush2 = scheduleFormatStyle.GetForeBrush(this.ForeColor);
             Font font = this.GetViewFont(scheduleFormatStyle);
             if (brush2 != null)
             {
                 graphics.DrawString(text, font, brush2, bounds, stringFormat);
             }
-            scheduleFormatStyle.ReleaseResources();
+            scheduleFormatStyle.DisposeResources();
         }
 
         /// <summary>
@@ -785,7 +785,7 @@ namespace Janus.Windows.Schedule
                     }
                 }
             }
-            scheduleFormatStyle.ReleaseResources();
+            scheduleFormatStyle.DisposeResources();
         }
 
         /// <summary>

@@ -117,7 +117,7 @@ namespace Janus.Windows.Schedule
 		{
 			formatStyle = (ScheduleFormatStyle) JanusLayoutReader.GetPropertyValue(info, "FormatStyle", typeof(ScheduleFormatStyle), null);
 			if (formatStyle != null)
-				formatStyle.parent = this;
+				formatStyle.owner = this;
 
 			borderColor = (Color)JanusLayoutReader.GetPropertyValue(info, "BorderColor", typeof(Color), Color.Blue);
 			imageIndex1 = (int)JanusLayoutReader.GetPropertyValue(info, "ImageIndex1", typeof(int), -1);
@@ -192,7 +192,7 @@ namespace Janus.Windows.Schedule
 		void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
 		{
 			//FormatStyle.
-			if (formatStyle != null && !formatStyle.IsDefault)
+			if (formatStyle != null && !formatStyle.IsEmpty)
 				info.AddValue("FormatStyle", formatStyle);
 
 			if (borderColor != Color.Blue)
@@ -296,8 +296,8 @@ namespace Janus.Windows.Schedule
 
 			if (formatStyle != null)
 			{
-				newAppointment.formatStyle = (ScheduleFormatStyle) this.formatStyle.Clone();
-				newAppointment.formatStyle.parent = newAppointment;
+				newAppointment.formatStyle = (ScheduleFormatStyle) this.formatStyle.Copy();
+				newAppointment.formatStyle.owner = newAppointment;
 			}
 
 			newAppointment.tag = this.tag;
@@ -325,8 +325,8 @@ namespace Janus.Windows.Schedule
 
 			if (formatStyle != null)
 			{
-				newAppointment.formatStyle = (ScheduleFormatStyle) this.formatStyle.Clone();
-				newAppointment.formatStyle.parent = newAppointment;
+				newAppointment.formatStyle = (ScheduleFormatStyle) this.formatStyle.Copy();
+				newAppointment.formatStyle.owner = newAppointment;
 			}
 
 			newAppointment.tag = this.tag;
@@ -510,11 +510,11 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public void ResetFormatStyle()
 		{
-			if (this.formatStyle != null && !this.formatStyle.IsDefault)
+			if (this.formatStyle != null && !this.formatStyle.IsEmpty)
 			{
 				// The old style is detached first, so edits made through a reference still held by
 				// a caller no longer reach this appointment.
-				this.formatStyle.parent = null;
+				this.formatStyle.owner = null;
 				this.formatStyle = new ScheduleFormatStyle(this, PredefinedStyle.None);
 			}
 		}
@@ -524,7 +524,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public bool ShouldSerializeFormatStyle()
 		{
-			return this.formatStyle != null && !this.formatStyle.IsDefault;
+			return this.formatStyle != null && !this.formatStyle.IsEmpty;
 		}
 
 		/// <summary>
@@ -533,7 +533,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private bool ShouldSerializeSettings()
 		{
-			if ((this.formatStyle != null && !this.formatStyle.IsDefault) || this.borderColor != Color.Blue)
+			if ((this.formatStyle != null && !this.formatStyle.IsEmpty) || this.borderColor != Color.Blue)
 				return true;
 			if (imageIndex1 != -1)
 				return true;

@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule
         public bool ShouldSerializeFormatStyle()
         {
             if (m_formatStyle == null) return false;
-            if (m_formatStyle.m_owner == this && m_formatStyle.IsDefault()) return false;
+            if (m_formatStyle.owner == this && m_formatStyle.IsEmpty) return false;
             return true;
         }
         [Description("Represents the image list index value of the forth image that will be applied to the appointments that match the condition.")]
@@ -265,8 +265,8 @@ namespace Janus.Windows.Schedule
         {
             ScheduleFormatCondition c = new ScheduleFormatCondition(m_field, m_conditionOperator, m_value1, m_value2);
             c.m_enabled = m_enabled;
-            c.m_formatStyle = FormatStyle.Clone();
-            c.m_formatStyle.m_owner = c;
+            c.m_formatStyle = FormatStyle.Copy();
+            c.m_formatStyle.owner = c;
             c.m_imageIndex1 = m_imageIndex1;
             c.m_imageIndex2 = m_imageIndex2;
             c.m_imageIndex3 = m_imageIndex3;

@@ -55,11 +55,11 @@ namespace Janus.Windows.Schedule
             // A loaded style is parented to this range so later style edits reach this range's
             // owner.
             if (this.formatStyle != null)
-                this.formatStyle.parentObject = this;
+                this.formatStyle.owner = this;
 
             this.alternatingFormatStyle = (ScheduleFormatStyle)JanusLayoutReader.GetPropertyValue(info, "AlternatingFormatStyle", typeof(ScheduleFormatStyle), null);
             if (this.alternatingFormatStyle != null)
-                this.alternatingFormatStyle.parentObject = this;
+                this.alternatingFormatStyle.owner = this;
 
             this.dayOfWeek = (ScheduleDayOfWeek)JanusLayoutReader.GetPropertyValue(info, "DayOfWeek", typeof(ScheduleDayOfWeek), ScheduleDayOfWeek.Monday);
             this.hourRangeStart = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, "StartTime", typeof(TimeSpan), new TimeSpan(8, 0, 0));
@@ -80,10 +80,10 @@ namespace Janus.Windows.Schedule
             if (this.dayOfWeek != ScheduleDayOfWeek.Monday)
                 info.AddValue("DayOfWeek", this.dayOfWeek);
 
-            if (this.formatStyle != null && !this.formatStyle.IsDefaultFormatStyle)
+            if (this.formatStyle != null && !this.formatStyle.IsEmpty)
                 info.AddValue("FormatStyle", this.formatStyle);
 
-            if (this.alternatingFormatStyle != null && !this.alternatingFormatStyle.IsDefaultFormatStyle)
+            if (this.alternatingFormatStyle != null && !this.alternatingFormatStyle.IsEmpty)
                 info.AddValue("AlternatingFormatStyle", this.alternatingFormatStyle);
 
             if (this.ShouldSerializeStartTime())
@@ -133,15 +133,15 @@ namespace Janus.Windows.Schedule
             ScheduleHourRange result = new ScheduleHourRange();
             if (this.alternatingFormatStyle != null)
             {
-                result.alternatingFormatStyle = this.alternatingFormatStyle.Clone();
-                result.alternatingFormatStyle.parentObject = result;
+                result.alternatingFormatStyle = this.alternatingFormatStyle.Copy();
+                result.alternatingFormatStyle.owner = result;
             }
             result.dayOfWeek = this.dayOfWeek;
             result.hourRangeEnd = this.hourRangeEnd;
             if (this.formatStyle != null)
             {
-                result.formatStyle = this.formatStyle.Clone();
-                result.formatStyle.parentObject = result;
+                result.formatStyle = this.formatStyle.Copy();
+                result.formatStyle.owner = result;
             }
             result.key = this.key;
             result.hourRangeStart = this.hourRangeStart;            
@@ -279,7 +279,7 @@ namespace Janus.Windows.Schedule
 
             // A style whose parent is another object is persisted even when it holds default
             // values.
-            if (this.formatStyle.parentObject == this && this.formatStyle.IsDefaultFormatStyle)
+            if (this.formatStyle.owner == this && this.formatStyle.IsEmpty)
                 return false;
 
             return true;
@@ -317,7 +317,7 @@ namespace Janus.Windows.Schedule
             if (this.alternatingFormatStyle == null)
                 return false;
 
-            if (this.alternatingFormatStyle.parentObject == this && this.alternatingFormatStyle.IsDefaultFormatStyle)
+            if (this.alternatingFormatStyle.owner == this && this.alternatingFormatStyle.IsEmpty)
                 return false;
 
             return true;

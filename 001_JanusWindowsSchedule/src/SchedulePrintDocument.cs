@@ -948,7 +948,7 @@ namespace Janus.Windows.Schedule
 			bool longDatesFit = true;
 			string text;
 			ScheduleFormatStyle headerStyle = new ScheduleFormatStyle(PredefinedStyle.Header);
-			headerStyle = headerStyle.Apply(schedule.HeadersFormatStyle);
+			headerStyle = headerStyle.Intersect(schedule.HeadersFormatStyle);
 			Rectangle headerRect;
 			DayHeader header;
 			int textWidth;
@@ -999,7 +999,7 @@ namespace Janus.Windows.Schedule
 					shortHeader.SetText(text);
 				}
 			}
-			headerStyle.Clear();
+			headerStyle.DisposeResources();
 		}
 		#endregion
 		#region Month View
@@ -1030,12 +1030,12 @@ namespace Janus.Windows.Schedule
 						cellRect.X -= pageWidth;
 					dayStyle = new ScheduleFormatStyle(schedule.MonthDaysFormatStyle);
 					if(day.GetDate().Month % 2 == 0)
-						dayStyle = dayStyle.Overlay(schedule.AlternatingMonthDaysFormatStyle);
+						dayStyle = dayStyle.Intersect(schedule.AlternatingMonthDaysFormatStyle);
 					if(day.GetFormatStyle() != null)
-						dayStyle = dayStyle.Overlay(day.GetFormatStyle());
+						dayStyle = dayStyle.Intersect(day.GetFormatStyle());
 					if(grayShading)
 					{
-						backBrush = dayStyle.GetBrush(cellRect);
+						backBrush = dayStyle.GetBackgroundBrush(cellRect);
 						if(backBrush != null)
 							g.FillRectangle(backBrush, cellRect);
 					}
@@ -1045,13 +1045,13 @@ namespace Janus.Windows.Schedule
 					cellRect.Width -= 1;
 					if(grayShading)
 					{
-						foreBrush = dayStyle.GetBrush(schedule.ForeColor);
+						foreBrush = dayStyle.GetBackgroundBrush(schedule.ForeColor);
 						if(foreBrush != null)
 							g.DrawString(day.GetDayText(), dayStyle.GetFont(MonthFont), foreBrush, cellRect, format);
 					}
 					else
 						g.DrawString(day.GetDayText(), dayStyle.GetFont(MonthFont), appStringBrush, cellRect, format);
-					dayStyle.Clear();
+					dayStyle.DisposeResources();
 				}
 			}
 			this.DrawDayHeaders(g, firstPage, lastPage);
@@ -1088,14 +1088,14 @@ namespace Janus.Windows.Schedule
 					cellRect.Height -= rowHeight;
 					dayStyle = new ScheduleFormatStyle(schedule.WeekDaysBackgroundStyle);
 					if(day.GetFormatStyle() != null)
-						dayStyle = dayStyle.Overlay(day.GetFormatStyle());
+						dayStyle = dayStyle.Intersect(day.GetFormatStyle());
 					if(grayShading)
 					{
-						backBrush = dayStyle.GetBrush(cellRect);
+						backBrush = dayStyle.GetBackgroundBrush(cellRect);
 						if(backBrush != null)
 							g.FillRectangle(backBrush, cellRect);
 					}
-					dayStyle.Clear();
+					dayStyle.DisposeResources();
 				}
 			}
 			if(layoutPages == LayoutPages.TwoPages)
@@ -1158,7 +1158,7 @@ namespace Janus.Windows.Schedule
 		{
 			Color windowStart = Color.Empty;
 			ScheduleFormatStyle headerStyle = new ScheduleFormatStyle(PredefinedStyle.Header);
-			headerStyle = headerStyle.Apply(schedule.HeadersFormatStyle);
+			headerStyle = headerStyle.Intersect(schedule.HeadersFormatStyle);
 			StringFormat format = new StringFormat();
 			format.Alignment = StringAlignment.Center;
 			format.FormatFlags = StringFormatFlags.NoWrap;
@@ -1168,7 +1168,7 @@ namespace Janus.Windows.Schedule
 				PrintPainter.DrawButton(g, Pens.Black, headerPlacement);
 			else
 			{
-				Brush b = headerStyle.GetBrush(headerPlacement);
+				Brush b = headerStyle.GetBackgroundBrush(headerPlacement);
 				windowStart = headerStyle.BackColor;
 
 				schedule.ScrollBarStyle.DrawButton(g, headerPlacement, false, false,
@@ -1176,7 +1176,7 @@ namespace Janus.Windows.Schedule
 			}
 			if(grayShading)
 			{
-				Brush foreBrush = headerStyle.GetBrush(schedule.ForeColor);
+				Brush foreBrush = headerStyle.GetBackgroundBrush(schedule.ForeColor);
 				if(foreBrush != null)
 					g.DrawString(text, this.ResolveHeaderFont(headerStyle), foreBrush, headerPlacement, format);
 			}
@@ -1185,7 +1185,7 @@ namespace Janus.Windows.Schedule
 
 			format.Dispose();
 			format = null;
-			headerStyle.Clear();
+			headerStyle.DisposeResources();
 		}
 
 		#region Date Headers
@@ -1313,16 +1313,16 @@ namespace Janus.Windows.Schedule
 			{
 				Brush b;
 				ScheduleFormatStyle tnStyle = new ScheduleFormatStyle(PredefinedStyle.TimeNavigator);
-				tnStyle = tnStyle.Apply(schedule.TimeNavigatorFormatStyle);
+				tnStyle = tnStyle.Intersect(schedule.TimeNavigatorFormatStyle);
 				Rectangle tnRect = frame;
 				tnRect.Width = timeNavigatorLeft - frame.Left - 5;
 				tnRect.Height = printBounds.Height;
 				Rectangle fillRect = tnRect;
 				fillRect.Height = frame.Height;
-				b = tnStyle.GetBrush(tnRect);
+				b = tnStyle.GetBackgroundBrush(tnRect);
 				if(b != null)
 					g.FillRectangle(b, fillRect);
-				tnStyle.Clear();
+				tnStyle.DisposeResources();
 				Rectangle allDayRect = new Rectangle(timeNavigatorLeft - 5, printBounds.Top + rowHeight, printBounds.Right - timeNavigatorLeft + 5, frame.Height - rowHeight);
 				if(schedule.GroupsByOwner() && schedule.ShowOwnersHeader)
 				{
@@ -1330,11 +1330,11 @@ namespace Janus.Windows.Schedule
 					allDayRect.Height -= rowHeight;
 				}
 				ScheduleFormatStyle allDayStyle = new ScheduleFormatStyle(PredefinedStyle.AllDay);
-				allDayStyle = allDayStyle.Apply(schedule.AllDayAreaBackgroundStyle);
-				b = allDayStyle.GetBrush(allDayRect);
+				allDayStyle = allDayStyle.Intersect(schedule.AllDayAreaBackgroundStyle);
+				b = allDayStyle.GetBackgroundBrush(allDayRect);
 				if(b != null)
 					g.FillRectangle(b, allDayRect);
-				allDayStyle.Clear();
+				allDayStyle.DisposeResources();
 			}
 			if(grayShading)
 				PrintPainter.DrawButton(g, SystemPens.ControlDark, frame);
@@ -1833,7 +1833,7 @@ namespace Janus.Windows.Schedule
 			Pen appPen = null;
 			Brush b;
 			ScheduleFormatStyle tnStyle = new ScheduleFormatStyle(PredefinedStyle.TimeNavigator);
-			tnStyle = tnStyle.Apply(schedule.TimeNavigatorFormatStyle);
+			tnStyle = tnStyle.Intersect(schedule.TimeNavigatorFormatStyle);
 			CultureInfo cultureInfo = CultureInfo.CurrentCulture;
 			string am = cultureInfo.DateTimeFormat.AMDesignator;
 			if(am == "")
@@ -1884,7 +1884,7 @@ namespace Janus.Windows.Schedule
 			DateTime dispDate = schedule.Dates[0].Date.Add(StartTime);
 			if(grayShading)
 			{
-				b = tnStyle.GetBrush(tnRect);
+				b = tnStyle.GetBackgroundBrush(tnRect);
 				if(b != null)
 					g.FillRectangle(b, tnRect);
 			}
@@ -1990,7 +1990,7 @@ namespace Janus.Windows.Schedule
 			rgn = null;
 			sf.Dispose();
 			sf = null;
-			tnStyle.Clear();
+			tnStyle.DisposeResources();
 			if(appPen != null)
 			{
 				appPen.Dispose();
@@ -2149,7 +2149,7 @@ namespace Janus.Windows.Schedule
 			if(grayShading)
 			{
 				tnStyle = new ScheduleFormatStyle(PredefinedStyle.TimeNavigator);
-				tnStyle = tnStyle.Apply(schedule.TimeNavigatorFormatStyle);
+				tnStyle = tnStyle.Intersect(schedule.TimeNavigatorFormatStyle);
 				lineColor = tnStyle.BackColor;
 				lineColor = ControlPaint.Dark(lineColor, 0);
 				g.DrawLine(schedule.GetPen(lineColor), timeNavigatorLeft - 5, this.timeNavigatorTop - 1, this.timeNavigatorLeft - 5, this.bottomY);
@@ -2297,7 +2297,7 @@ namespace Janus.Windows.Schedule
 			if(grayShading)
 			{
 				tnStyle = new ScheduleFormatStyle(PredefinedStyle.TimeNavigator);
-				tnStyle = tnStyle.Apply(schedule.TimeNavigatorFormatStyle);
+				tnStyle = tnStyle.Intersect(schedule.TimeNavigatorFormatStyle);
 				lineColor = tnStyle.BackColor;
 				lineColor = ControlPaint.Dark(lineColor, 0);
 				g.DrawLine(schedule.GetPen(lineColor), timeNavigatorLeft - 5, this.timeNavigatorTop - 1, this.timeNavigatorLeft - 5, this.bottomY);
@@ -2505,7 +2505,7 @@ namespace Janus.Windows.Schedule
 			format.FormatFlags = StringFormatFlags.NoWrap;
 			format.Trimming = StringTrimming.EllipsisCharacter;
 			baseStyle = new ScheduleFormatStyle(schedule.AppointmentsFormatStyle);
-			appStyle = baseStyle.Overlay(box.GetAppointment().FormatStyle);
+			appStyle = baseStyle.Intersect(box.GetAppointment().FormatStyle);
 			int imageIndex1 = box.GetAppointment().ImageIndex1;
 			int imageIndex2 = box.GetAppointment().ImageIndex2;
 			int imageIndex3 = box.GetAppointment().ImageIndex3;
@@ -2515,7 +2515,7 @@ namespace Janus.Windows.Schedule
 			{
 				if(condition.Enabled && condition.IsMatch(box.GetAppointment()))
 				{
-					appStyle = appStyle.Overlay(condition.FormatStyle);
+					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)
 						imageIndex1 = condition.ImageIndex1;
 					if(condition.ImageIndex2 != -1)
@@ -2602,9 +2602,9 @@ namespace Janus.Windows.Schedule
 					g.DrawString(text, appStyle.GetFont(ResolveDayFont()), appStringBrush, textRect, format);
 			}
 			if(appStyle != null)
-				appStyle.Clear();
+				appStyle.DisposeResources();
 			if(baseStyle != null)
-				baseStyle.Clear();
+				baseStyle.DisposeResources();
 			format.Dispose();
 			format = null;
 			if(clipRegion != null)
@@ -2786,7 +2786,7 @@ namespace Janus.Windows.Schedule
 			ScheduleFormatStyle baseStyle = null;
 			ScheduleFormatStyle appStyle = null;
 			baseStyle = new ScheduleFormatStyle(schedule.AppointmentsFormatStyle);
-			appStyle = baseStyle.Overlay(box.GetAppointment().FormatStyle);
+			appStyle = baseStyle.Intersect(box.GetAppointment().FormatStyle);
 			int imageIndex1 = box.GetAppointment().ImageIndex1;
 			int imageIndex2 = box.GetAppointment().ImageIndex2;
 			int imageIndex3 = box.GetAppointment().ImageIndex3;
@@ -2797,7 +2797,7 @@ namespace Janus.Windows.Schedule
 			{
 				if(condition.Enabled && condition.IsMatch(box.GetAppointment()))
 				{
-					appStyle = appStyle.Overlay(condition.FormatStyle);
+					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)
 						imageIndex1 = condition.ImageIndex1;
 					if(condition.ImageIndex2 != -1)
@@ -2853,9 +2853,9 @@ namespace Janus.Windows.Schedule
 			else
 				box.DrawText(g, text, textRect, this.ResolveHeaderFont(appStyle), appStringBrush, this.ShouldDrawTimeHint(box));
 			if(appStyle != null)
-				appStyle.Clear();
+				appStyle.DisposeResources();
 			if(baseStyle != null)
-				baseStyle.Clear();
+				baseStyle.DisposeResources();
 			if(clipRegion != null)
 			{
 				clipRegion.Dispose();
@@ -3035,10 +3035,10 @@ namespace Janus.Windows.Schedule
 			else
 				fInfo = schedule.ConditionedRowFormat(day, c, pFormatStyle, pHFormatStyle, owner, false);
 
-			b = fInfo.GetBrush(c.Bounds);
+			b = fInfo.GetBackgroundBrush(c.Bounds);
 			if(b != null)
 				g.FillRectangle(b, c.Bounds);
-			fInfo.Clear();
+			fInfo.DisposeResources();
 		}
 		
 		private void DrawDayViewContent(Graphics g, DayColumn day)
@@ -3049,9 +3049,9 @@ namespace Janus.Windows.Schedule
 				appPen = Pens.Black;
 
 			ScheduleFormatStyle p = new ScheduleFormatStyle(schedule.HourBackgroundStyle);
-			ScheduleFormatStyle p2 = p.Overlay(schedule.AlternatingHourBackgroundStyle);
-			ScheduleFormatStyle p1 = p.Overlay(schedule.WorkingHourBackgroundStyle);
-			ScheduleFormatStyle pH1 = p1.Overlay(schedule.AlternatingWorkingHourBackgroundStyle);
+			ScheduleFormatStyle p2 = p.Intersect(schedule.AlternatingHourBackgroundStyle);
+			ScheduleFormatStyle p1 = p.Intersect(schedule.WorkingHourBackgroundStyle);
+			ScheduleFormatStyle pH1 = p1.Intersect(schedule.AlternatingWorkingHourBackgroundStyle);
 
 			DayHeader c;
 			Rectangle r;
@@ -3069,10 +3069,10 @@ namespace Janus.Windows.Schedule
 			g.DrawLine(appPen, day.CellBounds.Left, day.CellBounds.Top, day.CellBounds.Left, day.CellBounds.Bottom);
 			g.DrawLine(appPen, day.CellBounds.Right, day.CellBounds.Top, day.CellBounds.Right, day.CellBounds.Bottom);
 			
-			pH1.Clear();
-			p1.Clear();
-			p2.Clear();
-			p.Clear();
+			pH1.DisposeResources();
+			p1.DisposeResources();
+			p2.DisposeResources();
+			p.DisposeResources();
 		}
 
 		#region MonthFont Property
