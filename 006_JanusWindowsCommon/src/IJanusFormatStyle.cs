@@ -37,7 +37,12 @@ namespace Janus.Windows.Common
         /// <summary>
         /// BackgroundImage
         /// </summary>
-		BackgroundImage
+		BackgroundImage,
+        // The features ButtonBar's format style (004) answers for in its Supports.
+        Alpha,
+        BackColor,
+        ForeColor,
+        ForeColorAlphaMode
 	}
 
 	/// <summary>
