@@ -86,7 +86,7 @@ namespace Janus.Windows.TimeLine
 				// and WorkStartTime/WorkEndTime check is only the fallback.
 				if (workHours.Count > 0)
 				{
-					Rectangle rect = new Rectangle(x, base.h(), itemRenderWidth, clipRectangle.Bottom - base.h());
+					Rectangle rect = new Rectangle(x, base.Margin, itemRenderWidth, clipRectangle.Bottom - base.Margin);
 					// The style is chosen from the last range in the column, so a column that ends
 					// in working time gets the working style.
 					if (workHours[workHours.Count - 1].IsWorkingTime)
@@ -107,7 +107,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else if (Utilities.RangeMatches(range, WorkWeek, WorkStartTime, WorkEndTime))
 				{
-					Rectangle rect = new Rectangle(x, base.h(), itemRenderWidth, clipRectangle.Bottom - base.h());
+					Rectangle rect = new Rectangle(x, base.Margin, itemRenderWidth, clipRectangle.Bottom - base.Margin);
 					Brush b = style.GetBackColorBrush(rect);
 					if (b != null)
 					{

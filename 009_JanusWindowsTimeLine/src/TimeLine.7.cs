@@ -917,8 +917,8 @@ namespace Janus.Windows.TimeLine
 			BottomTier.Height = (int)bottomTier.Font.GetHeight(g) + 14;
 			bottomTierCharWidth = (int)g.MeasureString(global::b.a("ᓀ"), BottomTier.Font, 0).Width;
 
-			base.a(TopTier.Height +
-				MiddleTier.Height + BottomTier.Height);
+			base.Margin = TopTier.Height +
+				MiddleTier.Height + BottomTier.Height;
 
 			measuresPending = false;
 
@@ -1013,19 +1013,19 @@ namespace Janus.Windows.TimeLine
 			{
 				// Rows per page also count the one shared pixel: height 300, header 60 and
 				// RowHeight 25 give 240/24 = 10 rows.
-				base.b(0, visibleRows.Count - 1, (ClientRectangle.Height - base.h()) / (RowHeight - 1), topRow.b());
+				base.SetVerticalBar(0, visibleRows.Count - 1, (ClientRectangle.Height - base.Margin) / (RowHeight - 1), topRow.b());
 			}
 			else
 			{
-				base.b(0, 0, (ClientRectangle.Height - base.h()) / (RowHeight - 1), 0);
+				base.SetVerticalBar(0, 0, (ClientRectangle.Height - base.Margin) / (RowHeight - 1), 0);
 			}
 			// Showing or hiding the scrollbar changes the client area, so the layout is recomputed
 			// from the start with the new state.
-			if ((ClientRectangle.Height - base.h()) / (RowHeight - 1) >= visibleRows.Count)
+			if ((ClientRectangle.Height - base.Margin) / (RowHeight - 1) >= visibleRows.Count)
 			{
-				if (base.k())
+				if (base.ShowVerticalScroll)
 				{
-					base.b(false);
+					base.ShowVerticalScroll = false;
 					// the DrawTimeline function calculates for scrolling too ! call it again
 					DrawTimeline(graphics);
 					return;
@@ -1033,9 +1033,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				if (!base.k())
+				if (!base.ShowVerticalScroll)
 				{
-					base.b(true);
+					base.ShowVerticalScroll = true;
 					// the DrawTimeline function calculates for scrolling too ! call it again
 					DrawTimeline(graphics);
 					return;
@@ -1059,7 +1059,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						// Moves the first interval left by the part of it that firstDate lies past its
@@ -1074,7 +1074,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
@@ -1108,7 +1108,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 
 					int numDaysInMonth = DateTime.DaysInMonth(FirstDate.Year, FirstDate.Month);
 					if (upperDateMiddle.Month != firstDate.Month || upperDateMiddle.Year != firstDate.Year)
@@ -1125,7 +1125,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
 					break;
 				case TimeLineInterval.Year:
@@ -1138,7 +1138,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 24 + numOfIntervals, ClientRectangle.Width / 300, horizontalScrollValue);
+					base.SetHorizontalBar(0, 24 + numOfIntervals, ClientRectangle.Width / 300, horizontalScrollValue);
 					if (upperDateMiddle.Year != firstDate.Year)
 					{
 						columnWidth -= (((float)(firstDate.Year - upperDateMiddle.Year) * intervalWidth)) / bottomTier.Count;
@@ -1159,7 +1159,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.c(11);
 						base.HScroll.g(11);
 					}
-					base.a(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
+					base.SetHorizontalBar(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
 						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;

@@ -272,7 +272,7 @@ namespace Janus.Windows.TimeLine
         {
             if (this.Created && this.editingItem == null && !this.calendarDropped)
             {
-                base.b(msgMouseWheelDelta);
+                base.OnMouseWheel(msgMouseWheelDelta);
                 if (this.hv)
                 {
                     // h is taken from intervalWidth, so h / intervalWidth below is always 1. Each wheel event moves
@@ -544,7 +544,7 @@ namespace Janus.Windows.TimeLine
 					{
 						// itemEditor moves in both branches. It is hidden only when its new top lies
 						// below the client bottom or above base.h().
-						if (this.itemEditor.Top + offset > this.ClientRectangle.Bottom || this.itemEditor.Top + offset < base.h())
+						if (this.itemEditor.Top + offset > this.ClientRectangle.Bottom || this.itemEditor.Top + offset < base.Margin)
 						{
 							this.itemEditor.Visible = false;
 							this.itemEditor.Top += offset;
@@ -1376,7 +1376,7 @@ namespace Janus.Windows.TimeLine
 				Rectangle client = this.ClientRectangle;
 				// The header strip is base.h() + 1 pixels high, and the tier scales are clipped to
 				// it.
-				client.Height = base.h() + 1;
+				client.Height = base.Margin + 1;
 
 				if (this.GridLines != GridLines.None)
 				{
@@ -1433,7 +1433,7 @@ namespace Janus.Windows.TimeLine
 					clientLeftJumpAhead = clientLeftJumpAhead + this.RowHeaderWidth;
 				}
 
-				clientHeaderAreaChecked = new Region(new Rectangle(clientLeftJumpAhead, base.h() + client.Top + 1, this.ClientRectangle.Width - clientLeftJumpAhead, this.ClientRectangle.Height - base.h()));
+				clientHeaderAreaChecked = new Region(new Rectangle(clientLeftJumpAhead, base.Margin + client.Top + 1, this.ClientRectangle.Width - clientLeftJumpAhead, this.ClientRectangle.Height - base.Margin));
 				e.Graphics.Clip = clientHeaderAreaChecked;
 				this.a(e.Graphics, trimFormat, e.ClipRectangle);
 
@@ -1447,7 +1447,7 @@ namespace Janus.Windows.TimeLine
 
 				// The border is drawn last so nothing covers it, and theme resources are released
 				// right after.
-				base.a(e.Graphics, base.a(), this.dragHelper, base.j());
+				base.DrawBorder(e.Graphics, base.BaseClientRectangle, this.dragHelper, base.GetBorderAppearance());
 				this.ReleaseThemeResources();
 
 				base.OnPaint(e);

@@ -150,7 +150,7 @@ namespace Janus.Windows.TimeLine
         private void PaintTimescale(System.Drawing.Graphics g, System.Drawing.Rectangle bounds)
         {
             System.Drawing.Rectangle headerBounds = bounds;
-            headerBounds.Height = ((ScrollableBase)timeLine).h() + 1;
+            headerBounds.Height = ((ScrollableBase)timeLine).Margin + 1;
             System.Drawing.Region oldClip = g.Clip;
             System.Drawing.Region clip = new System.Drawing.Region(new System.Drawing.Rectangle(headerBounds.Left, headerBounds.Top, headerBounds.Width, headerBounds.Height + 1));
             g.Clip = clip;
@@ -742,7 +742,7 @@ namespace Janus.Windows.TimeLine
                 CalculateScaleOffset(g);
                 totalPages = 1;
                 // The height left for rows is the page height minus the scale band.
-                int rowsHeight = printBounds.Height - ((ScrollableBase)timeLine).h() + 1;
+                int rowsHeight = printBounds.Height - ((ScrollableBase)timeLine).Margin + 1;
                 rowsPerPage = rowsHeight / rowHeight;
                 // Rounds up so a partial final page of rows is counted.
                 int verticalPages = printedRows.Count / rowsPerPage;
@@ -1225,7 +1225,7 @@ namespace Janus.Windows.TimeLine
                 // rowHeight - 1. The extra pixel after the scale height covers the line under the
                 // scale. For example, a scale 40 high, 3 rows and a rowHeight of 20 give 40 + 1 +
                 // 60 - 2 = 99.
-                bounds.Height = ((ScrollableBase)timeLine).h() + 1 + rowCount * rowHeight - (rowCount - 1);
+                bounds.Height = ((ScrollableBase)timeLine).Margin + 1 + rowCount * rowHeight - (rowCount - 1);
                 System.Drawing.Region clip = new Region(bounds);
                 e.Graphics.Clip = clip;
                 StringFormat format = new StringFormat();
@@ -1259,7 +1259,7 @@ namespace Janus.Windows.TimeLine
                 // Items get their own clip. It starts at the item area's left edge and just below
                 // the scale, so item bars never overdraw the scale or the row headers.
                 int itemsLeft = timeLine.f(printBounds.Left);
-                clip = new Region(new Rectangle(itemsLeft, ((ScrollableBase)timeLine).h() + bounds.Top + 1, bounds.Right - itemsLeft, bounds.Height - ((ScrollableBase)timeLine).h()));
+                clip = new Region(new Rectangle(itemsLeft, ((ScrollableBase)timeLine).Margin + bounds.Top + 1, bounds.Right - itemsLeft, bounds.Height - ((ScrollableBase)timeLine).Margin));
                 e.Graphics.Clip = clip;
                 PaintItems(e.Graphics, format, printBounds);
                 clip.Dispose();
@@ -1273,7 +1273,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    ((ScrollableBase)timeLine).a(e.Graphics, bounds, (HeaderPainter)null, BorderStyle.Flat);
+                    ((ScrollableBase)timeLine).DrawBorder(e.Graphics, bounds, (HeaderPainter)null, BorderStyle.Flat);
                 }
                 // Headers and footers draw after the clip is restored. They sit outside
                 // MarginBounds, above the top edge and below the bottom edge, so the chart clip
@@ -1503,7 +1503,7 @@ namespace Janus.Windows.TimeLine
                 // Vertical lines start at the scale offset and step one interval each, so they
                 // line up with the scale.
                 int x = (int)scaleOffset;
-                int top = bounds.Top + ((ScrollableBase)TimeLine).h() + 1;
+                int top = bounds.Top + ((ScrollableBase)TimeLine).Margin + 1;
                 int bottom = bounds.Bottom;
                 for (; x <= bounds.Right; x += intervalWidth)
                 {
@@ -1513,7 +1513,7 @@ namespace Janus.Windows.TimeLine
             if (TimeLine.GridLines == GridLines.Horizontal || timeLine.GridLines == GridLines.Both)
             {
                 int left = bounds.Left;
-                int y = ((ScrollableBase)timeLine).h() + 1 + bounds.Top;
+                int y = ((ScrollableBase)timeLine).Margin + 1 + bounds.Top;
                 int right = bounds.Right;
                 // Horizontal lines step rowHeight - 1 to match the shared row borders.
                 for (; y <= bounds.Bottom; y += rowHeight - 1)
@@ -1540,7 +1540,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            int top = ((ScrollableBase)timeLine).h() + area.Top + 1;
+            int top = ((ScrollableBase)timeLine).Margin + area.Top + 1;
             int rowsTop = top;
             RowInfo previousRow = null;
             TimeLineFormatStyle groupStyle = new TimeLineFormatStyle(PredefinedStyle.GroupRow);
