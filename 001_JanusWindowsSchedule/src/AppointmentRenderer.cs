@@ -989,7 +989,7 @@ namespace Janus.Windows.Schedule
 				return true;
 			}
 			TimeSpan span = this.schedule.acg;
-			span = span.Add(new System.TimeSpan(0, ((ScrollableBase)this.schedule).k().c() * this.schedule.MinuteInterval, 0));
+			span = span.Add(new System.TimeSpan(0, ((ScrollableBase)this.schedule).verticalScroll.LargeChange * this.schedule.MinuteInterval, 0));
 			if (this.dayEnd > span)
 			{
 				return true;

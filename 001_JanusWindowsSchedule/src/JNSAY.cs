@@ -56,7 +56,7 @@ namespace Janus.Windows.Schedule
 		protected internal override void Drop(Rectangle rect, object owner, System.Collections.ArrayList users, int itemHeight)
 		{
 			xa				= 0;
-			k().d(0);
+			verticalScroll.Value = 0;
 
 			ww				= true;
 			xe				= itemHeight;

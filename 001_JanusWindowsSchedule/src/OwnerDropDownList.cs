@@ -65,7 +65,7 @@ namespace Janus.Windows.Schedule
 
     protected override void OnScrollBarScroll(int scrollCode)
     {
-      this.topIndex = this.k().f();
+      this.topIndex = this.verticalScroll.Value;
       this.Invalidate();
     }
 
@@ -173,10 +173,10 @@ namespace Janus.Windows.Schedule
       // cancels the drop-down.
       if (!this.ClientRectangle.Contains(e.X, e.Y))
       {
-        if (this.k().Bounds.Contains(e.X, e.Y))
+        if (this.verticalScroll.Bounds.Contains(e.X, e.Y))
         {
-          Point position = this.k().PointToClient(Cursor.Position);
-          this.k().a(e, position.X, position.Y);
+          Point position = this.verticalScroll.PointToClient(Cursor.Position);
+          this.verticalScroll.PressAt(e, position.X, position.Y);
         }
         else
         {
@@ -199,7 +199,7 @@ namespace Janus.Windows.Schedule
       // Each drop starts scrolled to the first item, so a previous scroll position never carries
       // over.
       this.topIndex = 0;
-      this.k().d(0);
+      this.verticalScroll.Value = 0;
       this.items = users;
       this.itemHeight = itemHeight;
       this.ShowDropDown(rect, (IScheduleDropDownParent) owner);
@@ -249,9 +249,9 @@ namespace Janus.Windows.Schedule
         this.schedule.CurrentOwner = this.selectedOwner;
       }
       else if (this.scrollUp)
-        this.k().d(this.k().f() - 1);
+        this.verticalScroll.Value = this.verticalScroll.Value - 1;
       else
-        this.k().d(this.k().f() + 1);
+        this.verticalScroll.Value = this.verticalScroll.Value + 1;
     }
 
     protected override void OnDragLeave(EventArgs e)
@@ -372,14 +372,14 @@ namespace Janus.Windows.Schedule
           this.UnDrop(true);
           break;
         case Keys.PageUp:
-          if (this.k().Visible)
-            this.k().d(0);
+          if (this.verticalScroll.Visible)
+            this.verticalScroll.Value = 0;
           // PageUp and PageDown jump to the first or last item rather than by one page.
           this.SelectedOwner = (ScheduleAppointmentOwner) this.items[0];
           break;
         case Keys.PageDown:
-          if (this.k().Visible)
-            this.k().d(this.k().e());
+          if (this.verticalScroll.Visible)
+            this.verticalScroll.Value = this.verticalScroll.Minimum;
           this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.items.Count - 1];
           break;
         case Keys.Up:
@@ -389,15 +389,15 @@ namespace Janus.Windows.Schedule
               break;
             this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.b - 1];
             // Moving up scrolls only when the new selection is above the top visible row.
-            if (this.k().Visible && this.topIndex > this.selectedOwner.Index)
+            if (this.verticalScroll.Visible && this.topIndex > this.selectedOwner.Index)
             {
-              this.k().d(this.selectedOwner.b);
+              this.verticalScroll.Value = this.selectedOwner.b;
               break;
             }
             break;
           }
-          if (this.k().Visible)
-            this.k().d(this.k().e());
+          if (this.verticalScroll.Visible)
+            this.verticalScroll.Value = this.verticalScroll.Minimum;
           this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.items.Count - 1];
           break;
         case Keys.Down:
@@ -409,13 +409,13 @@ namespace Janus.Windows.Schedule
             // moving to item 7 from topIndex 2 scrolls to 7 - 5 + 1 = 3.
             int num = this.Height / this.itemHeight;
             this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.b + 1];
-            if (!this.k().Visible || this.topIndex + num > this.selectedOwner.b)
+            if (!this.verticalScroll.Visible || this.topIndex + num > this.selectedOwner.b)
               break;
-            this.k().d(this.selectedOwner.b - num + 1);
+            this.verticalScroll.Value = this.selectedOwner.b - num + 1;
             break;
           }
           // With nothing selected, Down selects the first item and Up selects the last.
-          this.k().d(0);
+          this.verticalScroll.Value = 0;
           this.SelectedOwner = (ScheduleAppointmentOwner) this.items[0];
           break;
         default:
@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
     private void InitializeComponent()
     {
       this.components = new Container();
-      this.k().MouseUp += new MouseEventHandler(this._scrollBar_MouseUp);
+      this.verticalScroll.MouseUp += new MouseEventHandler(this._scrollBar_MouseUp);
       JNSAD.a((Control) this, true);
     }
   }

@@ -139,7 +139,7 @@ namespace Janus.Windows.Schedule
 
 			// In week and month views one scroll-bar unit is one week, so the difference in units
 			// times 7 gives the shift in days.
-			int iday = (base.k().f() - this.acm) * 7;
+			int iday = (base.verticalScroll.Value - this.acm) * 7;
 
 			int dnumber = 7;
 			if (this.view == ScheduleView.MonthView)
@@ -154,15 +154,15 @@ namespace Janus.Windows.Schedule
 			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
 			if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 			{
-				base.k().d(this.acm);
+				base.verticalScroll.Value = this.acm;
 				return;
 			}
 			if (date < this.f(this.minDate))
 			{
-				base.k().d(this.acm);
+				base.verticalScroll.Value = this.acm;
 				return;
 			}
-			this.acm = base.k().f();
+			this.acm = base.verticalScroll.Value;
 			this.currentDate = this.currentDate.AddDays(iday);
 			this.appointmentsLayoutDirty = true;
 			this.f(null);
@@ -187,12 +187,12 @@ namespace Janus.Windows.Schedule
 				DateTime date = this.currentDate.AddDays(iday);
 				if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 				{
-					base.k().d(this.acm);
+					base.verticalScroll.Value = this.acm;
 					return;
 				}
 				if (date < this.f(this.minDate))
 				{
-					base.k().d(this.acm);
+					base.verticalScroll.Value = this.acm;
 					return;
 				}
 				this.acm = value;
@@ -233,21 +233,21 @@ namespace Janus.Windows.Schedule
 						SetVerticalScrollValue(this.acm + 1);
 						break;
 					case ScrollEventType.LargeDecrement:
-						SetVerticalScrollValue(this.acm - base.k().c());
+						SetVerticalScrollValue(this.acm - base.verticalScroll.LargeChange);
 						break;
 					case ScrollEventType.LargeIncrement:
-						SetVerticalScrollValue(this.acm + base.k().c());
+						SetVerticalScrollValue(this.acm + base.verticalScroll.LargeChange);
 						break;
 					case ScrollEventType.ThumbPosition:
-						SetVerticalScrollValue(base.k().f());
+						SetVerticalScrollValue(base.verticalScroll.Value);
 						break;
 					case ScrollEventType.EndScroll:
-						SetVerticalScrollValue(base.k().f());
+						SetVerticalScrollValue(base.verticalScroll.Value);
 						break;
 				}
 				// With ContinuousScroll set, acm is made to follow the scroll-bar position after
 				// the call.
-				if (this.acm != base.k().f() && this.continuousScroll) this.acm = base.k().f();
+				if (this.acm != base.verticalScroll.Value && this.continuousScroll) this.acm = base.verticalScroll.Value;
 			}
 		}
 		internal override void OnAreaStyleChanged(EventArgs e)
@@ -332,16 +332,16 @@ namespace Janus.Windows.Schedule
 				switch (scrollCode)
 				{
 					// Codes 7, 8 and 12 are tracked through j() and acq. All other codes go
-					// through k().
+					// through verticalScroll.
 					case 7:
 					case 8:
 					case 12:
-						base.j().e(this.firstColumn);
+						base.horizontalScroll.Value = this.firstColumn;
 						break;
 					default:
 						if (this.view != ScheduleView.DayView)
 						{
-							base.k().e(this.acm);
+							base.verticalScroll.Value = this.acm;
 							return;
 						}
 						// In day view the stored vertical position is aci.c(), or 0 when aci is
@@ -351,7 +351,7 @@ namespace Janus.Windows.Schedule
 						{
 							t = this.aci.c();
 						}
-						base.k().e(t);
+						base.verticalScroll.Value = t;
 						break;
 				}
 				return;
@@ -362,7 +362,7 @@ namespace Janus.Windows.Schedule
 				case 7:
 				case 8:
 				case 12:
-					this.firstColumn = base.j().f();
+					this.firstColumn = base.horizontalScroll.Value;
 					if (this.firstColumn < 0)
 						this.firstColumn = 0;
 
@@ -377,7 +377,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						base.k().d(this.acm);
+						base.verticalScroll.Value = this.acm;
 					}
 					return;
 				case 1:
@@ -1059,22 +1059,22 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.autoScrollForward)
 				{
-					base.k().d(base.k().f() + 1);
+					base.verticalScroll.Value = base.verticalScroll.Value + 1;
 				}
 				else
 				{
-					base.k().d(base.k().f() - 1);
+					base.verticalScroll.Value = base.verticalScroll.Value - 1;
 				}
 			}
 			else
 			{
 				if (this.autoScrollForward)
 				{
-					base.j().d(base.j().f() + 1);
+					base.horizontalScroll.Value = base.horizontalScroll.Value + 1;
 				}
 				else
 				{
-					base.j().d(base.j().f() - 1);
+					base.horizontalScroll.Value = base.horizontalScroll.Value - 1;
 				}
 			}
 

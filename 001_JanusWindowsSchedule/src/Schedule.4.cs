@@ -421,7 +421,7 @@ namespace Janus.Windows.Schedule
                         if (this.caretDate.Date < this.DateRange.Start.Date)
                         {
                             this.EnsureVisible(acm - 1);
-                            this.GetVerticalScroll().SetCoordinate(this.acm);
+                            this.verticalScroll.Value = this.acm;
                         }
                         break;
                     case Keys.Right:
@@ -431,7 +431,7 @@ namespace Janus.Windows.Schedule
                         if (this.caretDate > this.DateRange.End)
                         {
                             this.EnsureVisible(acm + 1);
-                            this.GetVerticalScroll().SetCoordinate(this.acm);
+                            this.verticalScroll.Value = this.acm;
                         }
                         break;
                 }
@@ -443,10 +443,10 @@ namespace Janus.Windows.Schedule
                 // The threshold is acg plus one yy-minute step per vertical scroll position. For
                 // example, acg 08:00, position 4 and yy 30 give 10:00, and a selection ending
                 // after that scrolls down one row.
-                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.GetVerticalScroll().GetPosition() * this.minuteInterval, 0));
+                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.verticalScroll.Value * this.minuteInterval, 0));
                 if (this.selectionRange.End.TimeOfDay > extendedStartTOD)
                 {
-                    this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
+                    this.verticalScroll.Value = this.verticalScroll.Value + 1;
                 }
                 else if (this.selectionRange.End.TimeOfDay == TimeSpan.Zero)
                 {
@@ -455,14 +455,14 @@ namespace Janus.Windows.Schedule
                     // range at midnight does not scroll.
                     if (this.selectionRange.End > this.selectionRange.Start)
                     {
-                        this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() + 1);
+                        this.verticalScroll.Value = this.verticalScroll.Value + 1;
                     }
                 }
                 else
                 {
                     if (this.selectionRange.Start.TimeOfDay < this.acg)
                     {
-                        this.GetVerticalScroll().SetCoordinate(this.GetVerticalScroll().GetCoordinate() - 1);
+                        this.verticalScroll.Value = this.verticalScroll.Value - 1;
                     }
                 }
 
@@ -487,7 +487,7 @@ namespace Janus.Windows.Schedule
                     }
                     if (found)
                     {
-                        int offset = this.GetHorizontalScroll().GetCoordinate();
+                        int offset = this.horizontalScroll.Value;
                         if (offset > 0)
                         {
                             if (visibleOwners.Count > 0)
@@ -503,7 +503,7 @@ namespace Janus.Windows.Schedule
                                 --offset;
                         }
 
-                        this.GetHorizontalScroll().SetCoordinate(offsetIndex * dayColumnWithAppointment + offset);
+                        this.horizontalScroll.Value = offsetIndex * dayColumnWithAppointment + offset;
                     }
                 }
 
@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
                     return dt;
 
                 this.EnsureVisible(acm - 1);
-                this.GetVerticalScroll().SetCoordinate(this.acm);
+                this.verticalScroll.Value = this.acm;
                 // Update(null) must follow the scroll so that GetDateAt reads the scrolled layout
                 // rather than the old one.
                 this.Update(null);
@@ -541,7 +541,7 @@ namespace Janus.Windows.Schedule
                     return dt;
 
                 this.EnsureVisible(acm + 1);
-                this.GetVerticalScroll().SetCoordinate(this.acm);
+                this.verticalScroll.Value = this.acm;
                 // Same as above: repaint before re-reading the border date.
                 this.Update(null);
 
@@ -634,8 +634,8 @@ namespace Janus.Windows.Schedule
 
                                         // Scroll only when the new column lies to the left of the
                                         // view, making it the first visible column.
-                                        if (this.GetHorizontalScroll().GetCoordinate() > dayPartitionIndex)
-                                            this.GetHorizontalScroll().SetCoordinate(dayPartitionIndex);
+                                        if (this.horizontalScroll.Value > dayPartitionIndex)
+                                            this.horizontalScroll.Value = dayPartitionIndex;
 
                                         return;
                                     }
@@ -686,8 +686,8 @@ namespace Janus.Windows.Schedule
                                         // This keeps the new column inside the DayColumns-wide
                                         // window. For example, with coordinate 0, DayColumns 3 and
                                         // new index 3, 0 + 3 - 1 < 3, so the coordinate becomes 1.
-                                        if (this.GetHorizontalScroll().GetCoordinate() + this.DayColumns - 1 < newScaleIndex)
-                                            this.GetHorizontalScroll().SetCoordinate(newScaleIndex - this.DayColumns + 1);
+                                        if (this.horizontalScroll.Value + this.DayColumns - 1 < newScaleIndex)
+                                            this.horizontalScroll.Value = newScaleIndex - this.DayColumns + 1;
 
                                         return;
                                     }

@@ -37,19 +37,19 @@ namespace Janus.Windows.Schedule
 				{
 					if (view == ScheduleView.DayView)
 					{
-						k().d(k().f() - k().c());
+						verticalScroll.Value = verticalScroll.Value - verticalScroll.LargeChange;
 					}
 					else
 					{
-						num = k().f() - k().c();
-						// If num equals acm, acm is moved by one before g runs. k().d then
+						num = verticalScroll.Value - verticalScroll.LargeChange;
+						// If num equals acm, acm is moved by one before g runs. verticalScroll.Value then
 						// receives acm, not num.
 						if (num == acm)
 						{
 							acm++;
 						}
 						g(num);
-						k().d(acm);
+						verticalScroll.Value = acm;
 					}
 					return true;
 				}
@@ -58,17 +58,17 @@ namespace Janus.Windows.Schedule
 				{
 					if (view == ScheduleView.DayView)
 					{
-						k().d(k().f() + k().c());
+						verticalScroll.Value = verticalScroll.Value + verticalScroll.LargeChange;
 					}
 					else
 					{
-						num2 = k().f() + k().c();
+						num2 = verticalScroll.Value + verticalScroll.LargeChange;
 						if (num2 == acm)
 						{
 							acm--;
 						}
 						g(num2);
-						k().d(acm);
+						verticalScroll.Value = acm;
 					}
 					return true;
 				}
