@@ -45,7 +45,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (currentItem.Visible)
 				{
-					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.Bounds));
+					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.proposedLayoutRectangle));
 					if (!rMerged.IsEmpty)
 					{
 						// The image index restarts at -1 for each item so a previous item's
@@ -53,13 +53,13 @@ namespace Janus.Windows.TimeLine
 						imageIndex = -1; //Reset value.
 						tlfsItem = newFormatStyle;
 						tlfsItemBar = newItemBarFormatStyle;
-						if (currentItem.FormatStyle != null && !currentItem.FormatStyle.IsEmpty)
+						if (currentItem.FormatStyle != null && !currentItem.FormatStyle.IsResourceEmpty())
 						{
-							tlfsItem = tlfsItem.Merge(currentItem.FormatStyle);
+							tlfsItem = tlfsItem.Override(currentItem.FormatStyle);
 						}
-						if (currentItem.ItemBarFomatStyle != null && !currentItem.ItemBarFomatStyle.IsEmpty)
+						if (currentItem.ItemBarFomatStyle != null && !currentItem.ItemBarFomatStyle.IsResourceEmpty())
 						{
-							tlfsItemBar = tlfsItemBar.Merge(currentItem.ItemBarFomatStyle);
+							tlfsItemBar = tlfsItemBar.Override(currentItem.ItemBarFomatStyle);
 						}
 
 						tlfsMerged = tlfsItem;
@@ -81,8 +81,8 @@ namespace Janus.Windows.TimeLine
 									}
 									if (tlfsToMerge.AllowMerge)
 									{
-										tlfsMerged = tlfsMerged.Merge(tlfsToMerge.FormatStyle);
-										tlfsItemBarMerged = tlfsItemBarMerged.Merge(tlfsToMerge.ItemsBarFormatStyle);
+										tlfsMerged = tlfsMerged.Override(tlfsToMerge.FormatStyle);
+										tlfsItemBarMerged = tlfsItemBarMerged.Override(tlfsToMerge.ItemsBarFormatStyle);
 									}
 									else
 									{
@@ -91,8 +91,8 @@ namespace Janus.Windows.TimeLine
 										// the item's base style, so whatever earlier matching
 										// conditions merged is dropped. Conditions after it still
 										// merge on top.
-										tlfsMerged = tlfsItem.Merge(tlfsToMerge.FormatStyle);
-										tlfsItemBarMerged = tlfsItemBar.Merge(tlfsToMerge.ItemsBarFormatStyle);
+										tlfsMerged = tlfsItem.Override(tlfsToMerge.FormatStyle);
+										tlfsItemBarMerged = tlfsItemBar.Override(tlfsToMerge.ItemsBarFormatStyle);
 									}
 								}
 							}
@@ -116,8 +116,8 @@ namespace Janus.Windows.TimeLine
 						
 						// The merged styles are per item. The two base styles are finished once,
 						// after both loops.
-						tlfsItem.AfterPaint();
-						tlfsItemBar.AfterPaint();
+						tlfsItem.ResetCache();
+						tlfsItemBar.ResetCache();
 					}
 				}
 			}
@@ -126,7 +126,7 @@ namespace Janus.Windows.TimeLine
 			{
 				foreach (TimeLineItem currentItem in paintedSelectedItems)
 				{
-					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.Bounds));
+					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.proposedLayoutRectangle));
 					if (!rMerged.IsEmpty)
 					{
 						tlfsItem = newFormatStyle;
@@ -147,13 +147,13 @@ namespace Janus.Windows.TimeLine
 									}
 									if (tlfsToMerge.AllowMerge)
 									{
-										tlfsMerged = tlfsMerged.Merge(tlfsToMerge.FormatStyle);
-										tlfsItemBarMerged = tlfsItemBarMerged.Merge(tlfsToMerge.ItemsBarFormatStyle);
+										tlfsMerged = tlfsMerged.Override(tlfsToMerge.FormatStyle);
+										tlfsItemBarMerged = tlfsItemBarMerged.Override(tlfsToMerge.ItemsBarFormatStyle);
 									}
 									else
 									{
-										tlfsMerged = tlfsItem.Merge(tlfsToMerge.FormatStyle);
-										tlfsItemBarMerged = tlfsItemBar.Merge(tlfsToMerge.ItemsBarFormatStyle);
+										tlfsMerged = tlfsItem.Override(tlfsToMerge.FormatStyle);
+										tlfsItemBarMerged = tlfsItemBar.Override(tlfsToMerge.ItemsBarFormatStyle);
 									}
 								}
 							}
@@ -165,13 +165,13 @@ namespace Janus.Windows.TimeLine
 						// In this loop the item's own styles are merged after the conditions, so
 						// they win over conditional formatting. In the loop over paintedItems above, the
 						// conditions are merged last and win over the item's styles.
-						if (currentItem.FormatStyle != null && !currentItem.FormatStyle.IsEmpty)
+						if (currentItem.FormatStyle != null && !currentItem.FormatStyle.IsResourceEmpty())
 						{
-							tlfsItem = tlfsItem.Merge(currentItem.FormatStyle);
+							tlfsItem = tlfsItem.Override(currentItem.FormatStyle);
 						}
-						if (currentItem.ItemBarFomatStyle != null && !currentItem.ItemBarFomatStyle.IsEmpty)
+						if (currentItem.ItemBarFomatStyle != null && !currentItem.ItemBarFomatStyle.IsResourceEmpty())
 						{
-							tlfsItemBar = tlfsItemBar.Merge(currentItem.ItemBarFomatStyle);
+							tlfsItemBar = tlfsItemBar.Override(currentItem.ItemBarFomatStyle);
 						}
 
 						if (currentItem.ImageIndex != -1)
@@ -188,22 +188,22 @@ namespace Janus.Windows.TimeLine
 							tlfsItemBar, 
 							viewRectangle);
 
-						tlfsItem.AfterPaint();
-						tlfsItemBar.AfterPaint();
+						tlfsItem.ResetCache();
+						tlfsItemBar.ResetCache();
 					}
 				}
 			}
 
 			stringFormat.LineAlignment = StringAlignment.Center;
-			newFormatStyle.AfterPaint();
-			newItemBarFormatStyle.AfterPaint();
+			newFormatStyle.ResetCache();
+			newItemBarFormatStyle.ResetCache();
 		}
 
 		private void PaintItemBackground(System.Drawing.Graphics g, TimeLineItem currentItem, TimeLineFormatStyle tlfsItem, 
 			Rectangle viewRectangle)
 		{
-			Rectangle rItemBounds = currentItem.ItemBounds;
-			Brush b = tlfsItem.GetBackgroundColorBrush(rItemBounds);
+			Rectangle rItemBounds = currentItem.proposedLayoutRectangle;
+			Brush b = tlfsItem.GetBackColorBrush(rItemBounds);
             
 
 			if (b != null)
@@ -230,7 +230,7 @@ namespace Janus.Windows.TimeLine
 			Rectangle viewRectangle)
 		{
 			
-			Rectangle itemLocation = Utilities.ToRectangle(currentItem.Bounds);
+			Rectangle itemLocation = Utilities.ToRectangle(currentItem.proposedLayoutRectangle);
 			Rectangle defaultItemLocation = itemLocation;
 			// An unfocused control highlights selected items only with HighlightInactive. The
 			// focused style selectedFormatStyle is used when the control has focus or when HideSelection is Never.
@@ -240,16 +240,16 @@ namespace Janus.Windows.TimeLine
 				{
 					if (hideSelection == HideSelection.HighlightInactive)
 					{
-						tlfsItem = tlfsItem.Merge(selectedInactiveFormatStyle);
+						tlfsItem = tlfsItem.Override(selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					tlfsItem = tlfsItem.Merge(selectedFormatStyle);
+					tlfsItem = tlfsItem.Override(selectedFormatStyle);
 				}
 			}
-			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.Bounds);
-			Brush backgroundColorBrush = tlfsItem.GetBackgroundColorBrush(rItemBounds);
+			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.proposedLayoutRectangle);
+			Brush backgroundColorBrush = tlfsItem.GetBackColorBrush(rItemBounds);
 			Brush foreColorBrush = tlfsItem.GetForeColor(this.ForeColor);
 
 			if (backgroundColorBrush != null)
@@ -338,7 +338,7 @@ namespace Janus.Windows.TimeLine
             
 			if (itemPen != null)
 			{
-				Utilities.DrawRectangleBorder(g, itemPen, Utilities.ToRectangle(currentItem.Bounds));
+				Utilities.DrawRectangleBorder(g, itemPen, Utilities.ToRectangle(currentItem.proposedLayoutRectangle));
 				itemPen.Dispose();
 				itemPen = null;
 			}
@@ -521,7 +521,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			defaultGroupRowStyle.AfterPaint();
+			defaultGroupRowStyle.ResetCache();
 		}
 
 		/// <summary>
@@ -577,11 +577,11 @@ namespace Janus.Windows.TimeLine
 					TimeLineGroup tlg;
 					tlg = groups[level - 1];
 					TimeLineFormatStyle merged = formatStyle;
-					if (tlg.FormatStyle.IsEmpty == false)
+					if (tlg.FormatStyle.IsResourceEmpty() == false)
 					{
-						merged = merged.Merge(tlg.FormatStyle);
+						merged = merged.Override(tlg.FormatStyle);
 					}
-					Brush b1 = merged.GetBackgroundColorBrush(mergedBackColor);
+					Brush b1 = merged.GetBackColorBrush(mergedBackColor);
 					if (b1 != null)
 					{
 						g.FillRectangle(b1, rd);
@@ -598,7 +598,7 @@ namespace Janus.Windows.TimeLine
 						newRegion.Dispose();
 						newRegion = null;
 					}
-					merged.AfterPaint();
+					merged.ResetCache();
 				}
 				else
 				{
@@ -707,7 +707,7 @@ namespace Janus.Windows.TimeLine
 					Brush bButton = null;
 					if (formatStyle != null)
 					{
-						bButton = formatStyle.GetBackgroundColorBrush(innerLocation);
+						bButton = formatStyle.GetBackColorBrush(innerLocation);
 						pen = new Pen(formatStyle.ForeColor);
 					}
 
@@ -1187,14 +1187,14 @@ namespace Janus.Windows.TimeLine
 
 			// Precedence from low to high: formatStyle, then the group's style, then the group
 			// row's style, then the selection style.
-			if (rowProperties.FormatStyle.IsEmpty == false)
+			if (rowProperties.FormatStyle.IsResourceEmpty() == false)
 			{
-				defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(rowProperties.FormatStyle);
+				defaultRowHeaderStyle = defaultRowHeaderStyle.Override(rowProperties.FormatStyle);
 			}
 
-			if (baseRow.FormatStyle.IsEmpty == false)
+			if (baseRow.FormatStyle.IsResourceEmpty() == false)
 			{
-				defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(baseRow.FormatStyle);
+				defaultRowHeaderStyle = defaultRowHeaderStyle.Override(baseRow.FormatStyle);
 			}
 
 			if (currentRow.IsSelected)
@@ -1203,12 +1203,12 @@ namespace Janus.Windows.TimeLine
 				{
 					if (hideSelection == HideSelection.HighlightInactive)
 					{
-						defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(selectedInactiveFormatStyle);
+						defaultRowHeaderStyle = defaultRowHeaderStyle.Override(selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					defaultRowHeaderStyle = defaultRowHeaderStyle.Merge(selectedFormatStyle);
+					defaultRowHeaderStyle = defaultRowHeaderStyle.Override(selectedFormatStyle);
 				}
 			}
 
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				Brush bBackColor = defaultRowHeaderStyle.GetBackgroundColorBrush(mergedBounds);
+				Brush bBackColor = defaultRowHeaderStyle.GetBackColorBrush(mergedBounds);
 				Color gradientColor = defaultRowHeaderStyle.BackColor;
 				if (defaultRowHeaderStyle.BackColorGradient.IsEmpty == false)
 				{

@@ -36,11 +36,11 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle formatStyle2 = formatStyle;
 			// Style precedence is base, then group, then row, and the selection style last, so
 			// later styles override earlier ones.
-			if (!group.FormatStyle.c())
+			if (!group.FormatStyle.HasResourceValues())
 			{
 				formatStyle2 = formatStyle2.Override(group.FormatStyle);
 			}
-			if (!timeLineGroupRow.FormatStyle.c())
+			if (!timeLineGroupRow.FormatStyle.HasResourceValues())
 			{
 				formatStyle2 = formatStyle2.Override(timeLineGroupRow.FormatStyle);
 			}

@@ -336,7 +336,7 @@ namespace Janus.Windows.TimeLine
 			for (int i=this.m_items.Count-1; i>=0; i--)
 			{
 				TimeLineItem item = (TimeLineItem)this.m_items[i];
-				if (item.Rectangle.Contains(x, y))
+				if (item.proposedLayoutRectangle.Contains(x, y))
 					return item;
 			}
 			return null;
@@ -649,7 +649,7 @@ namespace Janus.Windows.TimeLine
 			// Grab offset from the item's left edge, measured in bottom-tier units rather than
 			// pixels. AllMove subtracts it so the item keeps its position under the pointer
 			// instead of jumping its start to the pointer.
-			dragOffset = (this.mouseDownLocation.X - (int)(draggedItem.Rectangle.X)) / tempHTierWidth;
+			dragOffset = (this.mouseDownLocation.X - (int)(draggedItem.proposedLayoutRectangle.X)) / tempHTierWidth;
 			
 			bool allowDrop = this.AllowDrop;
 			// The control must accept drops onto itself for its own drag events to fire. The
@@ -675,7 +675,7 @@ namespace Janus.Windows.TimeLine
 			// Reselects the items deselected above, whether the drag was dropped or cancelled.
 			foreach (TimeLineItem x in draggedItems)
 			{
-				x.Item.IsSelectedInternal = true;
+				x.BoundItem.IsSelectedInternal = true;
 			}
 
 			dragging = false;
@@ -782,12 +782,12 @@ namespace Janus.Windows.TimeLine
 		{
 			// Taken before the move so that the group holding the item before the drop gets its
 			// rows refreshed.
-			RowInfo dropRow = GetRowOfItem(draggedItem.Item);
+			RowInfo dropRow = GetRowOfItem(draggedItem.BoundItem);
 			if (dragType == ItemDragType.Move)
 			{
 				// The target group is read at the master clone's dragged Y, so every dragged item
 				// goes to the same group.
-				TimeLineGroupRow dRow=GetGroupRowAt(new Point(pt.X,(int)draggedItem.Rectangle.Y));
+				TimeLineGroupRow dRow=GetGroupRowAt(new Point(pt.X,(int)draggedItem.proposedLayoutRectangle.Y));
 				bool CanDoDataEntery = CheckCanDoDataEntry(dRow);
 				// A null target means only the times change. This happens when group change is not
 				// allowed or any field in the group chain is read-only.
@@ -799,30 +799,30 @@ namespace Janus.Windows.TimeLine
 				{
 					if (this.m_SnapToGridLines)
 					{
-						rowStartTime = GetDateTimeAt((int)x.Rectangle.X + 1);
+						rowStartTime = GetDateTimeAt((int)x.proposedLayoutRectangle.X + 1);
 						rowStartTime = this.Floor(rowStartTime, this.BottomTier.Interval, this.BottomTier.Count);
 					}
 					else
-						rowStartTime = GetDateTimeAt((int)x.Rectangle.X);
+						rowStartTime = GetDateTimeAt((int)x.proposedLayoutRectangle.X);
 					// End is rebuilt from the duration so a move never changes an item's length.
 					DateTime rowEndTime = rowStartTime + x.Duration;
-					DroppingItemEventArgs die = new DroppingItemEventArgs(x.Item, rowStartTime, rowEndTime, dRow);
+					DroppingItemEventArgs die = new DroppingItemEventArgs(x.BoundItem, rowStartTime, rowEndTime, dRow);
 					OnDroppingItem(die);
 					// DroppingItem is raised per item, so cancelling one leaves the others moved.
 					if (!die.Cancel)
 					{
-						x.Item.Move(rowStartTime, rowEndTime);
+						x.BoundItem.Move(rowStartTime, rowEndTime);
 						if (dRow != null)
-							FillGroupRowData(dRow, x.Item);
-						ItemEventArgs ide = new ItemEventArgs(x.Item);
+							FillGroupRowData(dRow, x.BoundItem);
+						ItemEventArgs ide = new ItemEventArgs(x.BoundItem);
 						OnItemDropped(ide);
 					}
 				}
 			}
 			else if (dragType == ItemDragType.EndTimeChange)
-				draggedItem.Item.EndTime = draggedItem.EndTime;
+				draggedItem.BoundItem.EndTime = draggedItem.EndTime;
 			else
-				draggedItem.Item.StartTime = draggedItem.StartTime;
+				draggedItem.BoundItem.StartTime = draggedItem.StartTime;
 			if (dropRow != null && dropRow.GroupRow != null)
 				dropRow.GroupRow.GroupRootRow.Root.RefreshRows();
 			ResetDrag();
@@ -838,7 +838,7 @@ namespace Janus.Windows.TimeLine
 		private void ColDrag(DateTime date, Point pt)
 		{
 			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
-			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,draggedItem.Item.StartTime,date,dGroupRow);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.BoundItem,dragType,draggedItem.BoundItem.StartTime,date,dGroupRow);
 			OnDraggingItem(drgie);
 			if (drgie.Cancel)
 				return;
@@ -853,7 +853,7 @@ namespace Janus.Windows.TimeLine
 		private void RowDrag(DateTime date, Point pt)
 		{
 			TimeLineGroupRow dGroupRow = GetGroupRowAt(pt);
-			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,date,draggedItem.Item.EndTime,dGroupRow);
+			DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.BoundItem,dragType,date,draggedItem.BoundItem.EndTime,dGroupRow);
 			OnDraggingItem(drgie);
 			if (drgie.Cancel)
 				return;
@@ -895,7 +895,7 @@ namespace Janus.Windows.TimeLine
 				// in bottom-tier intervals. The DraggingItem event therefore reports the start and
 				// end the item would get.
 				DateTime dragStart = AddIntervals(date, -(float)dragOffset);
-				DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.Item,dragType,dragStart,dragStart.Add(draggedItem.Duration),dGroupRow);
+				DraggingItemEventArgs drgie = new DraggingItemEventArgs(draggedItem.BoundItem,dragType,dragStart,dragStart.Add(draggedItem.Duration),dGroupRow);
 				OnDraggingItem(drgie);
 				if (drgie.Cancel)
 					return;
@@ -1049,7 +1049,7 @@ namespace Janus.Windows.TimeLine
 			if (e.Button == MouseButtons.Left && !mouseDownLocation.IsEmpty && IsOutsideDragSize(e.X,e.Y))
 			{
 				bool pickup=false;
-				Rectangle rec = this.focusedItem.Bounds;
+				Rectangle rec = this.focusedItem.proposedLayoutRectangle;
 				bool AddSmidge = false;
 				// Items narrower than 10 px are hit-tested as 10 px wide so a resize can still be
 				// grabbed. The pointer's direction then picks which edge moves.

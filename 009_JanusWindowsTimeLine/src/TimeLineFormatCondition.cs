@@ -437,7 +437,7 @@ namespace Janus.Windows.TimeLine
         /// <returns><b>true</b> if the <see cref="Janus.Windows.TimeLine.TimeLineFormatCondition.FormatStyle"/> property should be persisted; otherwise, it returns <b>false</b>.</returns>
         public bool ShouldSerializeFormatStyle()
         {
-            return innerFormatStyle != null && !innerFormatStyle.IsEmpty();
+            return innerFormatStyle != null && !innerFormatStyle.IsResourceEmpty();
         }
 
         /// <summary>
@@ -448,7 +448,7 @@ namespace Janus.Windows.TimeLine
         /// </returns>
         public bool ShouldSerializeItemsBarFormatStyle()
         {
-            return innerItemsBarFormatStyle != null && !innerItemsBarFormatStyle.IsEmpty();
+            return innerItemsBarFormatStyle != null && !innerItemsBarFormatStyle.IsResourceEmpty();
         }
 
         /// <summary>

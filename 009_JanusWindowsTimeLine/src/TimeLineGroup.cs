@@ -126,7 +126,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// An allocated style that holds no settings is not persisted, so a read-only access
 			// adds nothing to the layout.
-			return formatStyle != null && !formatStyle.IsEmpty();
+			return formatStyle != null && !formatStyle.IsResourceEmpty();
 		}
 
 		/// <summary>

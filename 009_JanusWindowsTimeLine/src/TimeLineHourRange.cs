@@ -84,7 +84,7 @@ namespace Janus.Windows.TimeLine
 			if (dayOfWeek != DayOfWeek.Monday)
 				info.AddValue("DayOfWeek", dayOfWeek);
 			// A style left entirely at its defaults is not written.
-			if (formatStyle != null && !formatStyle.c())
+			if (formatStyle != null && !formatStyle.HasResourceValues())
 				info.AddValue("FormatStyle", formatStyle);
 			if (ShouldSerializeStartTime())
 				info.AddValue("StartTime", startTime);
@@ -266,7 +266,7 @@ namespace Janus.Windows.TimeLine
 			if (formatStyle == null)
 				return false;
 
-			if (formatStyle.aho == this && formatStyle.c())
+			if (formatStyle.aho == this && formatStyle.HasResourceValues())
 				return false;
 
 			return true;

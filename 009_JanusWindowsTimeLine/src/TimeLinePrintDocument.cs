@@ -72,7 +72,7 @@ namespace Janus.Windows.TimeLine
             }
             System.Drawing.Brush brush = null;
             TimeLineFormatStyle style = new TimeLineFormatStyle(PredefinedStyle.LowerScale);
-            style = style.b(this.TimeLine.LowerScaleTierFormatStyle);
+            style = style.FullOverride(this.TimeLine.LowerScaleTierFormatStyle);
             style = style.Override(this.TimeLine.BottomTier.FormatStyle);
             if (grayShading)
             {
@@ -106,7 +106,7 @@ namespace Janus.Windows.TimeLine
             format.FormatFlags |= System.Drawing.StringFormatFlags.FitBlackBox;
             format.FormatFlags |= System.Drawing.StringFormatFlags.MeasureTrailingSpaces;
             TimeLineFormatStyle style = new TimeLineFormatStyle(PredefinedStyle.UpperScale);
-            style = style.b(this.TimeLine.UpperScaleTiersFormatStyle);
+            style = style.FullOverride(this.TimeLine.UpperScaleTiersFormatStyle);
             style = style.Override(tier.FormatStyle);
             System.Drawing.Brush brush = null;
             if (grayShading)
@@ -1377,11 +1377,11 @@ namespace Janus.Windows.TimeLine
                         style = mergedStyle;
                         itemBarStyle = mergedBarStyle;
                         // The item's own style is applied over any condition styles.
-                        if (item.FormatStyle != null && !item.FormatStyle.c())
+                        if (item.FormatStyle != null && !item.FormatStyle.HasResourceValues())
                         {
                             style = style.Override(item.FormatStyle);
                         }
-                        if (item.ItemBarFomatStyle != null && !item.ItemBarFomatStyle.c())
+                        if (item.ItemBarFomatStyle != null && !item.ItemBarFomatStyle.HasResourceValues())
                         {
                             itemBarStyle = itemBarStyle.Override(item.ItemBarFomatStyle);
                         }
@@ -1544,9 +1544,9 @@ namespace Janus.Windows.TimeLine
             int rowsTop = top;
             RowInfo previousRow = null;
             TimeLineFormatStyle groupStyle = new TimeLineFormatStyle(PredefinedStyle.GroupRow);
-            groupStyle = groupStyle.b(timeLine.GroupRowsFormatStyle);
+            groupStyle = groupStyle.FullOverride(timeLine.GroupRowsFormatStyle);
             TimeLineFormatStyle headerStyle = new TimeLineFormatStyle(PredefinedStyle.RowHeader);
-            headerStyle = headerStyle.b(timeLine.RowHeadersFormatStyle);
+            headerStyle = headerStyle.FullOverride(timeLine.RowHeadersFormatStyle);
             TimeLineGroup group = null;
             if (!grayShading)
             {
@@ -1662,11 +1662,11 @@ namespace Janus.Windows.TimeLine
             row.a(rowBounds);
             row.c(expandBounds);
             TimeLineFormatStyle style = groupStyle;
-            if (!group.FormatStyle.c())
+            if (!group.FormatStyle.HasResourceValues())
             {
                 style = style.Override(group.FormatStyle);
             }
-            if (!groupRow.FormatStyle.c())
+            if (!groupRow.FormatStyle.HasResourceValues())
             {
                 style = style.Override(groupRow.FormatStyle);
             }
@@ -1697,7 +1697,7 @@ namespace Janus.Windows.TimeLine
                 fillBounds.Width = area.Width;
                 TimeLineGroup parentGroup = row.Node.a().a();
                 TimeLineFormatStyle parentStyle = groupStyle;
-                if (!parentGroup.FormatStyle.c())
+                if (!parentGroup.FormatStyle.HasResourceValues())
                 {
                     parentStyle = parentStyle.Override(parentGroup.FormatStyle);
                 }
@@ -1796,11 +1796,11 @@ namespace Janus.Windows.TimeLine
             }
             row.c(expandBounds);
             TimeLineFormatStyle style = headerStyle;
-            if (!group.FormatStyle.c())
+            if (!group.FormatStyle.HasResourceValues())
             {
                 style = style.Override(group.FormatStyle);
             }
-            if (!groupRow.FormatStyle.c())
+            if (!groupRow.FormatStyle.HasResourceValues())
             {
                 style = style.Override(groupRow.FormatStyle);
             }
