@@ -23,10 +23,10 @@ namespace Janus.Windows.Schedule
                 }
                 if (d())
                 {
-                    IntPtr intPtr = JNSAN.a(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
-                    int col = JNSAN.azh(intPtr, 13);
+                    IntPtr intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
+                    int col = JNSAN.GetThemeSysColor(intPtr, 13);
                     Color color = ColorTranslator.FromOle(col);
-                    JNSAN.a(ref intPtr);
+                    JNSAN.CloseThemeData(ref intPtr);
                     intPtr = IntPtr.Zero;
                     if (color.R == 0x31 && color.G == 0x6a && color.B == 0xc5)
                     {
@@ -101,10 +101,9 @@ namespace Janus.Windows.Schedule
                 {
                     return false;
                 }
-                IntPtr intPtr = JNSAN.a(IntPtr.Zero);
-                IntPtr ptr = JNSAN.a(intPtr, 12);
-                int cx = ptr.ToInt32();
-                JNSAN.a(IntPtr.Zero, intPtr);
+                IntPtr intPtr = JNSAN.GetDC(IntPtr.Zero);
+                int cx = JNSAN.GetDeviceCaps(intPtr, 12);
+                JNSAN.ReleaseDC(IntPtr.Zero, intPtr);
                 if (cx < 16)
                 {
                     return false;
@@ -143,9 +142,9 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private static bool d()
         {
-            int num = JNSAN.azn();
+            int num = JNSAN.GetThemeAppProperties();
             bool flag = (num & 1) != 0;
-            return flag && JNSAN.a();
+            return flag && JNSAN.IsAppThemed();
         }
 
         /// <summary>
@@ -154,14 +153,14 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public static bool a(Graphics graphics, Rectangle r, int part, int state)
         {
-            IntPtr hTheme = JNSAN.a(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
+            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.bc rect = JNSAN.bc.a(r);
-            JNSAN.a(hTheme, hdc, part, state, rect, rect);
+            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
+            JNSAN.DrawThemeBackground(hTheme, hdc, part, state, rect, rect);
             // The assert covers only ReleaseHdc; the drawing call above runs without it.
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
@@ -172,19 +171,19 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.a(ref hTheme);
+            JNSAN.CloseThemeData(ref hTheme);
             return true;
         }
 
         public static bool a(Graphics graphics, Rectangle r, bool focus)
         {
-            IntPtr hTheme = JNSAN.a(IntPtr.Zero, global::b.a("ᒽᒻᒮᒮᒿᒲᒮᓀ"));
+            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒽᒻᒮᒮᒿᒲᒮᓀ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.bc rect = JNSAN.bc.a(r);
+            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
             int state;
             if (focus)
             {
@@ -194,7 +193,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            JNSAN.a(hTheme, hdc, 2, state, rect, rect);
+            JNSAN.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
@@ -204,19 +203,19 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.a(ref hTheme);
+            JNSAN.CloseThemeData(ref hTheme);
             return true;
         }
 
         public static bool a(Graphics graphics, Rectangle r, bool focus, bool hot)
         {
-            IntPtr hTheme = JNSAN.a(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
+            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.bc rect = JNSAN.bc.a(r);
+            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
             int state;
             if (focus)
             {
@@ -226,7 +225,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            JNSAN.a(hTheme, hdc, 2, state, rect, rect);
+            JNSAN.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
@@ -236,7 +235,7 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.a(ref hTheme);
+            JNSAN.CloseThemeData(ref hTheme);
             return true;
         }
 

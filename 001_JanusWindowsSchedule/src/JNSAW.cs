@@ -252,7 +252,7 @@ namespace Janus.Windows.Schedule
 			if (_mszRealTipWindow.Width == 0)
 			{
 				IntPtr hWnd		= IntPtr.Zero;
-				IntPtr hDC 		= JNSAN.a(hWnd);
+				IntPtr hDC 		= JNSAN.GetDC(hWnd);
 				Graphics dc		= JNSAD.a(hDC);
 
 				SizeF sz		= dc.MeasureString(m_strTipText, font, 0);
@@ -262,19 +262,19 @@ namespace Janus.Windows.Schedule
 				_mszRealTipWindow.Width +=1;
 
 				dc.Dispose();
-				JNSAN.a(hWnd, hDC);
+				JNSAN.ReleaseDC(hWnd, hDC);
 			}
 			else
 			{ // if the tooltip has width, but no height calculate the height from the width.
 				if (_mszRealTipWindow.Height == 0)
 				{
 					IntPtr hWnd = IntPtr.Zero;
-					IntPtr hDC = JNSAN.a(hWnd);
+					IntPtr hDC = JNSAN.GetDC(hWnd);
 					Graphics dc = JNSAD.a(hDC);
 
 					_mszRealTipWindow.Height = (int)dc.MeasureString(m_strTipText, font, _mszRealTipWindow.Width).Height + 1;
 					dc.Dispose();
-					JNSAN.a(hWnd, hDC);
+					JNSAN.ReleaseDC(hWnd, hDC);
 				}
 			}
 
@@ -347,7 +347,7 @@ namespace Janus.Windows.Schedule
 			CreateHandle(cp);
 			
 			// The window is shown without activation so the owner keeps focus.
-			JNSAN.a(Handle, SW_SHOWNOACTIVATE);
+			JNSAN.ShowWindow(Handle, SW_SHOWNOACTIVATE);
 
 			// Fade starts at opacity 20 and climbs in OnFade.
 			if (m_bCapture && m_bFade)
@@ -404,7 +404,7 @@ namespace Janus.Windows.Schedule
 		private void Create()
 		{
 			CreateTipWindow();
-			JNSAN.c(JNSAN.a(IntPtr.Zero, IDC_ARROW));
+			JNSAN.SetCursor(JNSAN.LoadCursor(IntPtr.Zero, IDC_ARROW));
 			m_bShown		= true;
 		}
 
@@ -434,7 +434,7 @@ namespace Janus.Windows.Schedule
 				if (screenLocation.Equals(m_ptLocation))
 					return;
 				m_ptLocation = screenLocation;
-				JNSAN.a(Handle, IntPtr.Zero, screenLocation.X, screenLocation.Y, 0, 0, 0x211 /* SWP_NOOWNERZORDER | SWP_NOACTIVATE | SWP_NOSIZE */);
+				JNSAN.SetWindowPos(Handle, IntPtr.Zero, screenLocation.X, screenLocation.Y, 0, 0, 0x211 /* SWP_NOOWNERZORDER | SWP_NOACTIVATE | SWP_NOSIZE */);
 				// A layered window does not repaint on move, so its image is pushed again.
 				if (m_bCapture)
 					DrawInk(m_ptLocation);
@@ -469,7 +469,7 @@ namespace Janus.Windows.Schedule
 
 			if (m_bShown)
 			{
-				JNSAN.a(Handle, SW_HIDE);
+				JNSAN.ShowWindow(Handle, SW_HIDE);
 				DestroyHandle();
 			}
 			// The message filter is removed shortly after on a 10ms timer rather than here. Hide
@@ -511,7 +511,7 @@ namespace Janus.Windows.Schedule
 		
 			if (m_bShown)
 			{
-				JNSAN.a(Handle, SW_HIDE);
+				JNSAN.ShowWindow(Handle, SW_HIDE);
 				DestroyHandle();
 				if (m_timerDelay != null)
 				{
@@ -606,7 +606,7 @@ namespace Janus.Windows.Schedule
 					return;
 
 				case 0x0020://WM_SETCURSOR
-					JNSAN.c(JNSAN.a(IntPtr.Zero, IDC_ARROW));
+					JNSAN.SetCursor(JNSAN.LoadCursor(IntPtr.Zero, IDC_ARROW));
 					return;
 
 				case 0x0084://WM_NCHITTEST
@@ -641,34 +641,34 @@ namespace Janus.Windows.Schedule
 			Rectangle rect =  new Rectangle(0, 0, _mszRealTipWindow.Width, _mszRealTipWindow.Height);
 			DrawTipWindow(dcImage, rect);
 
-			IntPtr desktop						= JNSAN.a(IntPtr.Zero);
-			IntPtr dcMemory 					= JNSAN.azl(desktop);
+			IntPtr desktop						= JNSAN.GetDC(IntPtr.Zero);
+			IntPtr dcMemory 					= JNSAN.CreateCompatibleDC(desktop);
 			IntPtr hBitmap						= p_Bmp.GetHbitmap(Color.FromArgb(0));
-			IntPtr hOldFont						= JNSAN.b(dcMemory, hBitmap);
+			IntPtr hOldFont						= JNSAN.SelectObject(dcMemory, hBitmap);
 
-			JNSAN.be topLoc	= new JNSAN.be();
-			topLoc.a		= ptLocation.X;
-			topLoc.b		= ptLocation.Y;
-			JNSAN.be botLoc	= new JNSAN.be();
-			botLoc.a		= 0;
-			botLoc.b		= 0;
-			JNSAN.bd tipSize	= new JNSAN.bd();
-			tipSize.a		= _mszRealTipWindow.Width;
-			tipSize.b		= _mszRealTipWindow.Height;
-			JNSAN.bb blend					= new JNSAN.bb();
-			blend.a							= 0;
+			JNSAN.POINT topLoc	= new JNSAN.POINT();
+			topLoc.x		= ptLocation.X;
+			topLoc.y		= ptLocation.Y;
+			JNSAN.POINT botLoc	= new JNSAN.POINT();
+			botLoc.x		= 0;
+			botLoc.y		= 0;
+			JNSAN.SIZE tipSize	= new JNSAN.SIZE();
+			tipSize.cx		= _mszRealTipWindow.Width;
+			tipSize.cy		= _mszRealTipWindow.Height;
+			JNSAN.BLENDFUNCTION blend					= new JNSAN.BLENDFUNCTION();
+			blend.BlendOp							= 0;
 			// Opacity is the constant alpha. The last field of 1 asks for per-pixel source alpha.
-			blend.c							= (byte)m_iOpacity;
-			blend.b							= 0;
-			blend.d							= 1;
-			JNSAN.a(Handle, desktop, ref topLoc, ref tipSize, dcMemory, ref botLoc, 0, ref blend, 0x2);
+			blend.SourceConstantAlpha							= (byte)m_iOpacity;
+			blend.BlendFlags							= 0;
+			blend.AlphaFormat							= 1;
+			JNSAN.UpdateLayeredWindow(Handle, desktop, ref topLoc, ref tipSize, dcMemory, ref botLoc, 0, ref blend, 0x2);
 
 			// The previously selected bitmap is restored before the memory DC and bitmap are
 			// freed. GDI requires this order.
-			JNSAN.b(dcMemory, hOldFont);
-			JNSAN.a(IntPtr.Zero, desktop);
-			JNSAN.d(hBitmap);
-			JNSAN.azi(dcMemory);
+			JNSAN.SelectObject(dcMemory, hOldFont);
+			JNSAN.ReleaseDC(IntPtr.Zero, desktop);
+			JNSAN.DeleteObject(hBitmap);
+			JNSAN.DeleteDC(dcMemory);
 
 			dcImage.Dispose();
 			p_Bmp.Dispose();
@@ -676,15 +676,15 @@ namespace Janus.Windows.Schedule
 
 		protected void OnPaint(System.Windows.Forms.Message m)
 		{
-			JNSAN.f ps			= new JNSAN.f();
-			IntPtr dcPaint		= JNSAN.a(m.HWnd, ref ps);
+			JNSAN.PAINTSTRUCT ps			= new JNSAN.PAINTSTRUCT();
+			IntPtr dcPaint		= JNSAN.BeginPaint(m.HWnd, ref ps);
 			
-			JNSAN.e wrect		= new JNSAN.e();
-			JNSAN.a(m.HWnd, ref wrect);
+			JNSAN.WINDOWRECT wrect		= new JNSAN.WINDOWRECT();
+			JNSAN.GetWindowRect(m.HWnd, ref wrect);
 
 			// Window-rect size is right minus left and bottom minus top, so the paint covers the
 			// whole window.
-			Rectangle rect =  new Rectangle(0, 0, wrect.c - wrect.a, wrect.d - wrect.b);
+			Rectangle rect =  new Rectangle(0, 0, wrect.right - wrect.left, wrect.bottom - wrect.top);
 
 			Graphics dc			= JNSAD.a(dcPaint);
 			// Drawing goes off-screen first to avoid flicker.
@@ -696,7 +696,7 @@ namespace Janus.Windows.Schedule
 			p_Bmp.Dispose();
 
 			dc.Dispose();
-			JNSAN.azk(m.HWnd, ref ps);
+			JNSAN.EndPaint(m.HWnd, ref ps);
 		}
 
 		private void AdjustTimer()
