@@ -103,7 +103,7 @@ namespace Janus.Windows.Schedule
 			[DllImport("user32.dll")]
 			internal static extern bool ShowWindow(IntPtr hWnd, int nCmdShow);
 			[DllImport("user32.dll")]
-			internal static extern IntPtr LoadCursor(IntPtr hInstance, int lpCursorName);
+			internal static extern IntPtr LoadCursor(IntPtr hInstance, uint lpCursorName);
 			[DllImport("user32.dll")]
 			internal static extern IntPtr SetCursor(IntPtr hCursor);
 			[DllImport("user32.dll")]
