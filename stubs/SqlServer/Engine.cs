@@ -172,9 +172,9 @@ namespace SqlServerStub
             {
                 if (sql.IndexOf("databases", StringComparison.OrdinalIgnoreCase) >= 0) RefreshDatabases();
                 var parser = new Parser(sql, this);
-                foreach (var s in parser.ParseBatch()) Run(s, f);
+                RunSeq(parser.ParseBatch(), f);
             }
-            catch (Flow) { }
+            catch (Flow fl) { if (fl.Kind.StartsWith("goto:")) Fail(new SqlError(133, "A GOTO statement references the label '" + fl.Kind.Substring(5) + "' but the label has not been declared."), f); }
             catch (Exception e) { Fail(e, f); }
         }
 
@@ -235,7 +235,7 @@ namespace SqlServerStub
                     }
                     var p = new Parser(stmt, this);
                     foreach (var kv in f.Vars) p.VarTypes[kv.Key] = kv.Value.Type;
-                    try { foreach (var s in p.ParseBatch()) Run(s, f); } catch (Flow) { }
+                    try { RunSeq(p.ParseBatch(), f); } catch (Flow) { }
                     int ord = 0;
                     for (int i = 2; i < args.Count; i++)
                         if (args[i].Output) { Var v; f.Vars.TryGetValue(args[i].Name, out v); o.ReturnValue(i, args[i].Name, args[i].Type, v == null ? null : v.Value); ord++; }
@@ -326,7 +326,7 @@ namespace SqlServerStub
             var tempsBefore = TempTables(); bool savedNoCount = noCount;
             try
             {
-                foreach (var s in parser.ParseBatch()) Run(s, f);
+                RunSeq(parser.ParseBatch(), f);
             }
             catch (Flow fl) { if (fl.Kind != "return") throw; }
             finally { noCount = savedNoCount; foreach (var t in TempTables().Except(tempsBefore)) NonQuery("DROP TABLE IF EXISTS temp." + Parser.Q(t), null); }
@@ -359,7 +359,7 @@ namespace SqlServerStub
             }
             foreach (var d in decls) if (!f.Vars.ContainsKey(d.Name)) f.Vars[d.Name] = new Var { Type = d.Type };
             foreach (var kv in f.Vars) p.VarTypes[kv.Key] = kv.Value.Type;
-            try { foreach (var s in p.ParseBatch()) Run(s, f); } catch (Flow fl) { if (fl.Kind != "return") throw; }
+            try { RunSeq(p.ParseBatch(), f); } catch (Flow fl) { if (fl.Kind != "return") throw; }
             for (int i = 2; i < args.Count; i++) if (args[i].Output && args[i].Name != null) outs[i] = f.Vars[args[i].Name].Value;
             return 0;
         }
@@ -388,7 +388,7 @@ namespace SqlServerStub
             fnDepth = f.Depth; bool savedNoCount = noCount; var savedCapture = capture; noCount = true; capture = null;
             try
             {
-                try { foreach (var s in parser.ParseBatch()) Run(s, f); } catch (Flow fl) { if (fl.Kind != "return") throw; }
+                try { RunSeq(parser.ParseBatch(), f); } catch (Flow fl) { if (fl.Kind != "return") throw; }
                 if (intoTemp == null) return f.ReturnStmt == null || f.ReturnStmt.Sql == null ? null : Values.To(parser.Returns, Eval(f.ReturnStmt.Sql, f.ReturnStmt.Vars, f));
                 NonQuery("DROP TABLE IF EXISTS temp." + Parser.Q(intoTemp), null);
                 if (parser.ReturnTable != null) NonQuery("ALTER TABLE temp." + Parser.Q(parser.Returns) + " RENAME TO " + Parser.Q(intoTemp), null);
@@ -461,6 +461,28 @@ namespace SqlServerStub
 
         byte DoneToken(Frame f) { return f.InProc ? (byte)0xFF : (byte)0xFD; }
 
+        /// <summary>Runs statements in order; GOTO jumps to a label of this list (read on to it when it lies ahead) or of an outer one.</summary>
+        void RunSeq(IEnumerable<Stmt> stmts, Frame f)
+        {
+            var seen = new List<Stmt>(); var e = stmts.GetEnumerator(); int i = 0; string target = null;
+            while (true)
+            {
+                Stmt s;
+                if (i < seen.Count) s = seen[i];
+                else { if (!e.MoveNext()) break; s = e.Current; seen.Add(s); }
+                i++;
+                if (target != null) { if (s.Kind == "label" && s.Name == target) target = null; continue; }
+                try { Run(s, f); }
+                catch (Flow fl) when (fl.Kind.StartsWith("goto:"))
+                {
+                    string label = fl.Kind.Substring(5);
+                    int k = seen.FindIndex(x => x.Kind == "label" && x.Name == label);
+                    if (k >= 0) i = k + 1; else target = label;
+                }
+            }
+            if (target != null) throw new Flow("goto:" + target);
+        }
+
         void Run(Stmt s, Frame f)
         {
             if (Cancelled()) throw new Flow("cancel");
@@ -470,7 +492,9 @@ namespace SqlServerStub
             switch (s.Kind)
             {
                 case "noop": return;
-                case "block": foreach (var x in s.Body) Run(x, f); return;
+                case "block": RunSeq(s.Body, f); return;
+                case "label": return;
+                case "goto": throw new Flow("goto:" + s.Name);
                 case "if":
                     if (Test(s.Sql, s.Vars, f)) Run(s.A, f); else if (s.B != null) Run(s.B, f);
                     return;
@@ -584,7 +608,7 @@ namespace SqlServerStub
                 {
                     var sql = Values.ToText(Eval(s.Sql, s.Vars, f)) ?? "";
                     var nf = new Frame { InProc = f.InProc, Proc = f.Proc, Depth = f.Depth + 1 };
-                    try { foreach (var x in new Parser(sql, this).ParseBatch()) Run(x, nf); } catch (Flow fl) { if (fl.Kind != "return") throw; }
+                    try { RunSeq(new Parser(sql, this).ParseBatch(), nf); } catch (Flow fl) { if (fl.Kind != "return") throw; }
                     return;
                 }
                 case "try":

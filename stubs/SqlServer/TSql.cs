@@ -221,7 +221,8 @@ namespace SqlServerStub
 
         Stmt StatementCore()
         {
-            if (Cur.K == K.Id && !Cur.Quoted && Peek().K == K.Op && Peek().S == ":") { p += 2; return new Stmt { Kind = "noop" }; }
+            if (Cur.K == K.Id && !Cur.Quoted && Peek().K == K.Op && Peek().S == ":") { p += 2; return new Stmt { Kind = "label", Name = t[p - 2].S.ToLowerInvariant() }; }
+            if (Is("GOTO")) { p++; return new Stmt { Kind = "goto", Name = Ident().ToLowerInvariant() }; }
             string kw = Cur.U;
             switch (kw)
             {
@@ -264,6 +265,7 @@ namespace SqlServerStub
                 {
                     p++; bool paren = AcceptOp("("); var s = new Stmt { Kind = "raiserror", Args = new List<ExecArg>() };
                     do { string ty; s.Args.Add(new ExecArg { Sql = Expr(out ty) }); } while (AcceptOp(","));
+                    if (!paren && Cur.K == K.Str) { s.Args = new List<ExecArg> { new ExecArg { Sql = Lit(Cur.S) }, new ExecArg { Sql = "16" }, new ExecArg { Sql = "1" } }; p++; } // RAISERROR 50001 'text' 
                     if (paren) ExpectOp(")");
                     if (Accept("WITH")) { do p++; while (AcceptOp(",")); }
                     s.Vars = vars; return s;
@@ -316,7 +318,7 @@ namespace SqlServerStub
                 p++;
             }
         }
-        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE OPEN FETCH CLOSE DEALLOCATE WAITFOR".Split(' '));
+        static readonly HashSet<string> StatementStart = new HashSet<string>("SELECT INSERT UPDATE DELETE DECLARE SET IF WHILE BEGIN END RETURN EXEC EXECUTE CREATE ALTER DROP USE PRINT RAISERROR TRUNCATE COMMIT ROLLBACK BACKUP RESTORE GRANT ELSE OPEN FETCH CLOSE DEALLOCATE WAITFOR GOTO".Split(' '));
 
         bool StartsExpr()
         {
