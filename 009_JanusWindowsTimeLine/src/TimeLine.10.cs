@@ -94,14 +94,14 @@ namespace Janus.Windows.TimeLine
 
 						if ( row == null )
 						{
-							b( null, firstDate, topRow.b(), -1 );
+							b( null, firstDate, topRow.NodeIndex, -1 );
 							return;
 						}
 
 						// When row.b() is less than base.VScroll.Value, base.VScroll.Value is set to row.b().
-						if ( row.b() < base.VScroll.Value )
+						if ( row.NodeIndex < base.VScroll.Value )
 						{
-							base.VScroll.Value = row.b();
+							base.VScroll.Value = row.NodeIndex;
 						}
 					}
 
@@ -113,7 +113,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else if ( topRow != null )
 				{
-					b( null, firstDate, topRow.b(), -1 );
+					b( null, firstDate, topRow.NodeIndex, -1 );
 				}
 			}
 			else if ( zone == FocusZone.BottomTierScale )
@@ -575,7 +575,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach ( TimeLineGroupRow r in groupRows )
 					{
-						if ( r.Group.Index == row.c() )
+						if ( r.Group.Index == row.GroupIndex )
 						{
 							// A group row qualifies when its Group.Index equals row.c() and
 							// Utilities.CompareForGrouping reports its Value equal to row.a().b(). Every such row is
@@ -612,7 +612,7 @@ namespace Janus.Windows.TimeLine
 
 			foreach ( TimeLineGroupRow r in groupRows )
 			{
-				if ( r.Group.Index == row.c() )
+				if ( r.Group.Index == row.GroupIndex )
 				{
 					if ( Utilities.CompareForGrouping( r.Value, row.Node.b(), null, true ) == 0 )
 					{
@@ -684,7 +684,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// Double-clicks inside row.c() are ignored here; base.OnDoubleClick still runs
 					// at the end.
-					if ( !row.c().Contains( pt.X, pt.Y ) )
+					if ( !row.GroupRowRectangle.Contains( pt.X, pt.Y ) )
 					{
 						if ( row.a() != null )
 						{
@@ -694,7 +694,7 @@ namespace Janus.Windows.TimeLine
 								// example, an indent of 20 and row.c() of 2 give Left + 40, and
 								// only points strictly between that and that plus RowHeaderWidth
 								// count.
-								int left = ClientRectangle.Left + groupIndent * row.c();
+								int left = ClientRectangle.Left + groupIndent * row.GroupIndex;
 								if ( pt.X > left && pt.X < left + RowHeaderWidth )
 								{
 									row.Node.a().a( !row.Node.a().a() );

@@ -437,7 +437,7 @@ namespace Janus.Windows.TimeLine
 				{
 					currentRow.SetBounds(Rectangle.Empty);
 				}
-				else if (currentRow.RowNumber >= topRow.RowNumber)
+				else if (currentRow.NodeIndex >= topRow.NodeIndex)
 				{
 					if (currentRow.Type == RowType.Group)
 					{
@@ -482,9 +482,9 @@ namespace Janus.Windows.TimeLine
 						// 6, it still reaches into the view, so its header is drawn 19 pixels
 						// above the first row and rowTop is put back afterwards.
 						int maxY = currentRow.Bounds.Height / (RowHeight - 1);
-						if (currentRow.RowNumber + maxY > topRow.RowNumber)
+						if (currentRow.NodeIndex + maxY > topRow.NodeIndex)
 						{
-							rowTop -= ((topRow.RowNumber - currentRow.RowNumber) * (RowHeight - 1));
+							rowTop -= ((topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1));
 							//Dibujar RowHeader
 							if (currentRow.ParentRow != null)
 							{
@@ -496,7 +496,7 @@ namespace Janus.Windows.TimeLine
 										defaultGroupRowStyle, viewRectangle);
 								}
 							}
-							rowTop += (topRow.RowNumber - currentRow.RowNumber) * (RowHeight - 1);
+							rowTop += (topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1);
 						}
 					}
 					currentRow.SetBounds(Rectangle.Empty);

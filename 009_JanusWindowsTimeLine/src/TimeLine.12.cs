@@ -32,7 +32,7 @@ namespace Janus.Windows.TimeLine
 			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
 			Rectangle rect3 = new Rectangle(num2 + (this.groupIndent - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
 			jnsq.a(rect2);
-			jnsq.c(rect3);
+			jnsq.GroupRowRectangle = rect3;
 			TimeLineFormatStyle formatStyle2 = formatStyle;
 			// Style precedence is base, then group, then row, and the selection style last, so
 			// later styles override earlier ones.

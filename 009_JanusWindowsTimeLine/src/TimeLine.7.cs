@@ -346,7 +346,7 @@ namespace Janus.Windows.TimeLine
 				foreach (RowNode schim in kc)
 				{
 					ass = new RowInfo(RowType.Group, schim, mc);
-					ass.c(kc.a().ail);
+					ass.GroupIndex = kc.a().ail;
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
@@ -742,14 +742,14 @@ namespace Janus.Windows.TimeLine
 				// 73 px.
 				int height = RowHeight * (tierRenderer.Count - numRowsBeforeUpdate) - (tierRenderer.Count - (numRowsBeforeUpdate + 1));
 				groupRowHeaderRectangle = new Rectangle(x, 0, width, height);
-				TgroupRow.b(groupRowHeaderRectangle);
+				TgroupRow.GroupRowHeaderRectangle = groupRowHeaderRectangle;
 
 				// Only the first row added here keeps the header rectangle. The rest get
 				// Rectangle.Empty, so the header is drawn once across them all.
 				for (count = numRowsBeforeUpdate + 1; count < tierRenderer.Count; ++count)
 				{
 					TgroupRow1 = tierRenderer.a(count);
-					TgroupRow1.b(Rectangle.Empty);
+					TgroupRow1.GroupRowHeaderRectangle = Rectangle.Empty;
 				}
 			}
 			dt.a(W);
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// Rows per page also count the one shared pixel: height 300, header 60 and
 				// RowHeight 25 give 240/24 = 10 rows.
-				base.SetVerticalBar(0, visibleRows.Count - 1, (ClientRectangle.Height - base.Margin) / (RowHeight - 1), topRow.b());
+				base.SetVerticalBar(0, visibleRows.Count - 1, (ClientRectangle.Height - base.Margin) / (RowHeight - 1), topRow.NodeIndex);
 			}
 			else
 			{

@@ -500,7 +500,7 @@ namespace Janus.Windows.TimeLine
 
 	                if (this.topRow != null)
 	                {	// It could be the TimeLine non-virtaully scrollable, hence no vscrollbar to get from.
-	                    row = this.topRow.b();
+	                    row = this.topRow.NodeIndex;
 	                }
 
 	                base.VScroll.f(row);
@@ -537,7 +537,7 @@ namespace Janus.Windows.TimeLine
 					// offset is computed from the old topRow before topRow moves to the new row. Rows
 					// are RowHeight − 1 pixels apart: going from row 10 to row 7 with RowHeight 20
 					// gives 3 × 19 = 57 pixels down.
-					int offset = (this.topRow.b() - base.VScroll.Value) * (this.RowHeight - 1);
+					int offset = (this.topRow.NodeIndex - base.VScroll.Value) * (this.RowHeight - 1);
 					// visibleRows is indexed by row, so it needs an entry for every vertical position.
 					this.topRow = (RowInfo)this.visibleRows[base.VScroll.Value];
 					if (this.itemEditor != null)
@@ -1605,7 +1605,7 @@ namespace Janus.Windows.TimeLine
 				foreach (RowInfo area in this.visibleRows)
 				{
 					// Returns the first area whose b() equals searchTag, or null when none does.
-					if (area.b() == searchTag)
+					if (area.NodeIndex == searchTag)
 					{
 						areaResult = area;
 						break;

@@ -1166,9 +1166,9 @@ namespace Janus.Windows.TimeLine
                             // b() is used as the row's position in visibleRows. Scrolling happens
                             // only when that position is below h(), and it sets the scroll value
                             // to exactly that position.
-                            if (trTarget.b() < base.VScroll.Value)
+                            if (trTarget.NodeIndex < base.VScroll.Value)
                             {
-                                base.VScroll.Value = trTarget.b();
+                                base.VScroll.Value = trTarget.NodeIndex;
                             }
                         }
                     }
@@ -1217,9 +1217,9 @@ namespace Janus.Windows.TimeLine
                             // Scrolls just enough to bring the target row into view. Example: h()
                             // at 10, d() at 5 and a target at position 15 give 16 > 15, so e
                             // receives 11.
-                            if (trTarget.b() + 1 > base.VScroll.Value + base.VScroll.LargeChange)
+                            if (trTarget.NodeIndex + 1 > base.VScroll.Value + base.VScroll.LargeChange)
                             {
-                                base.VScroll.Value = trTarget.b() + 1 - base.VScroll.LargeChange;
+                                base.VScroll.Value = trTarget.NodeIndex + 1 - base.VScroll.LargeChange;
                             }
                         }
                     }
@@ -1246,9 +1246,9 @@ namespace Janus.Windows.TimeLine
                     this.b(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
-                    if (trTarget.b() + 1 > base.VScroll.Value + base.VScroll.LargeChange)
+                    if (trTarget.NodeIndex + 1 > base.VScroll.Value + base.VScroll.LargeChange)
                     {
-                        base.VScroll.Value = trTarget.b() + 1 - base.VScroll.LargeChange;
+                        base.VScroll.Value = trTarget.NodeIndex + 1 - base.VScroll.LargeChange;
                     }
                     break;
 
@@ -1261,9 +1261,9 @@ namespace Janus.Windows.TimeLine
                     this.b(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
-                    if (trTarget.b() < base.VScroll.Value)
+                    if (trTarget.NodeIndex < base.VScroll.Value)
                     {
-                        base.VScroll.Value = trTarget.b();
+                        base.VScroll.Value = trTarget.NodeIndex;
                     }
                     break;
 
@@ -1281,7 +1281,7 @@ namespace Janus.Windows.TimeLine
 
             if (this.focusedRow != null)
             {
-                for (int i = focusedRow.b() + 1; i < this.visibleRows.Count; i++)
+                for (int i = focusedRow.NodeIndex + 1; i < this.visibleRows.Count; i++)
                 {
                     trGroup = (RowInfo)this.visibleRows[i];
                     if (trGroup.RowType == RowType.Group)
@@ -1302,7 +1302,7 @@ namespace Janus.Windows.TimeLine
 
             if (this.focusedRow != null)
             {
-                for (int i = focusedRow.b() - 1; i >= 0; i--)
+                for (int i = focusedRow.NodeIndex - 1; i >= 0; i--)
                 {
                     trGroup = (RowInfo)this.visibleRows[i];
                     if (trGroup.RowType == RowType.Group)

@@ -797,7 +797,7 @@ namespace Janus.Windows.TimeLine
                     // ancestor, so it prints even under a collapsed group.
                     if (expanded || PrintCollapsedRows || row.Node.Group.ail <= lastLevel)
                     {
-                        row.b(printedRows.Count);
+                        row.NodeIndex = printedRows.Count;
                         // When the last group level is shown as a row header, its group rows
                         // become headers beside the records, not rows of their own.
                         if (row.Node.Group.ail != TimeLine.Groups.Count - 1 || !TimeLine.ShowLastGroupAsRowHeader)
@@ -826,7 +826,7 @@ namespace Janus.Windows.TimeLine
                 {
                     if (row.RowType == RowType.Record)
                     {
-                        row.b(printedRows.Count);
+                        row.NodeIndex = printedRows.Count;
                         printedRows.Add(row);
                     }
                 }
@@ -862,7 +862,7 @@ namespace Janus.Windows.TimeLine
             {
                 Janus.Windows.TimeLine.Internal.RowInfo groupRow;
                 groupRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Group, node, parent);
-                groupRow.c(nodes.a().ail);
+                groupRow.GroupIndex = nodes.a().ail;
                 rows.a(groupRow);
                 if (node.a() != null)
                 {
@@ -1092,14 +1092,14 @@ namespace Janus.Windows.TimeLine
                 // The row header spans every record row added under this parent, with the shared
                 // borders removed. For example, 3 rows of 20 give 60 - 2 = 58.
                 System.Drawing.Rectangle headerBounds = new Rectangle(headerLeft, 0, headerWidth, rowHeight * (rows.Count - firstRowIndex) - (rows.Count - (firstRowIndex + 1)));
-                headerRow.b(headerBounds);
+                headerRow.GroupRowHeaderRectangle = headerBounds;
                 for (int index = firstRowIndex + 1; index < rows.Count; index++)
                 {
                     Janus.Windows.TimeLine.Internal.RowInfo row;
                     row = rows.a(index);
                     // Only the first row carries the header bounds. The others are emptied so the
                     // header is painted once.
-                    row.b(System.Drawing.Rectangle.Empty);
+                    row.GroupRowHeaderRectangle = System.Drawing.Rectangle.Empty;
                 }
             }
             parent.a(rowCount);
@@ -1581,7 +1581,7 @@ namespace Janus.Windows.TimeLine
                         {
                             if (row.a() != null)
                             {
-                                if (row.b() != System.Drawing.Rectangle.Empty)
+                                if (row.GroupRowHeaderRectangle != System.Drawing.Rectangle.Empty)
                                 {
                                     PaintRowHeader(g, top, rowsTop, row, row.a(), previousRow, stringFormat, headerStyle, bounds);
                                 }
@@ -1601,10 +1601,10 @@ namespace Janus.Windows.TimeLine
                         {
                             // Converts the header height into a row count to see whether it
                             // reaches the current row.
-                            if (index + row.b().Height / (rowHeight - 1) > currentRow)
+                            if (index + row.GroupRowHeaderRectangle.Height / (rowHeight - 1) > currentRow)
                             {
                                 top -= (currentRow - index) * (rowHeight - 1);
-                                if (row.b() != System.Drawing.Rectangle.Empty)
+                                if (row.GroupRowHeaderRectangle != System.Drawing.Rectangle.Empty)
                                 {
                                     PaintRowHeader(g, top, rowsTop, row, row.a(), previousRow, stringFormat, groupStyle, bounds);
                                 }
@@ -1660,7 +1660,7 @@ namespace Janus.Windows.TimeLine
             // indent of 20 gives a 3 px left inset plus the level.
             System.Drawing.Rectangle expandBounds = new Rectangle(left + (timeLine.GroupIndent - 14) / 2 + level, top + (rowHeight - 14) / 2, 14, 14);
             row.a(rowBounds);
-            row.c(expandBounds);
+            row.GroupRowRectangle = expandBounds;
             TimeLineFormatStyle style = groupStyle;
             if (!group.FormatStyle.HasResourceValues())
             {
@@ -1777,9 +1777,9 @@ namespace Janus.Windows.TimeLine
         {
             int level = groupRow.Group.Index;
             TimeLineGroup group = groupRow.Group;
-            System.Drawing.Rectangle headerBounds = row.b();
+            System.Drawing.Rectangle headerBounds = row.GroupRowHeaderRectangle;
             headerBounds.Y = top;
-            row.b(headerBounds);
+            row.GroupRowHeaderRectangle = headerBounds;
             // A header continued from a previous page clamps its content to the top of the rows
             // area, so the caption stays visible.
             if (top < rowsTop)
@@ -1794,7 +1794,7 @@ namespace Janus.Windows.TimeLine
                 // The expand box and its margin take 16 px off the header content.
                 expandWidth = 16;
             }
-            row.c(expandBounds);
+            row.GroupRowRectangle = expandBounds;
             TimeLineFormatStyle style = headerStyle;
             if (!group.FormatStyle.HasResourceValues())
             {
