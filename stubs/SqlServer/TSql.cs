@@ -797,7 +797,7 @@ namespace SqlServerStub
 
         Stmt Update()
         {
-            Accept("TOP"); // UPDATE TOP (n) is not kept
+            string top = Top();
             string target = TableNameRaw(out bool temp);
             if (Accept("WITH")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
             Expect("SET");
@@ -837,6 +837,7 @@ namespace SqlServerStub
             }
             else if (Accept("WHERE")) { string ty; where = Expr(out ty); }
             var cols = db.Columns(realTable);
+            if (top != null && from == null) where = "rowid IN (SELECT rowid FROM " + TableName2(realTable) + (where != null ? " WHERE " + where : "") + " LIMIT " + top + ")";
             var sb = new StringBuilder("UPDATE " + TableName2(realTable) + (alias != null ? " AS " + Q(alias) : "") + " SET ");
             sb.Append(string.Join(", ", sets.Select(x => Q(x.Key) + " = " + Conv(cols, x.Key, x.Value))));
             if (from != null) sb.Append(" FROM " + from);
@@ -844,8 +845,18 @@ namespace SqlServerStub
             return new Stmt { Kind = "sql", Sql = sb.ToString(), Vars = vars };
         }
 
+        // TOP n / TOP (n) of UPDATE and DELETE
+        string Top()
+        {
+            if (!Accept("TOP")) return null;
+            string ty, n;
+            if (AcceptOp("(")) { n = Expr(out ty); ExpectOp(")"); } else n = Primary(out ty);
+            return n;
+        }
+
         Stmt Delete()
         {
+            string top = Top();
             Accept("FROM");
             string target = TableNameRaw(out bool temp);
             if (Accept("WITH")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
@@ -860,6 +871,7 @@ namespace SqlServerStub
                 return new Stmt { Kind = "sql", Sql = sql + ")", Vars = vars };
             }
             string w = Accept("WHERE") ? " WHERE " + Expr(out ty) : "";
+            if (top != null) w = " WHERE rowid IN (SELECT rowid FROM " + TableName2(target) + w + " LIMIT " + top + ")";
             return new Stmt { Kind = "sql", Sql = "DELETE FROM " + TableName2(target) + w, Vars = vars };
         }
 
