@@ -800,7 +800,7 @@ namespace Janus.Windows.Schedule
 
 					#region Dibujo del rectángulo
 					Pen penDraw = new Pen(SystemColors.Highlight);
-					Utils.DrawRectangle(g, penDraw, dayMouse.Bounds);
+					JNSAD.a(g, penDraw, dayMouse.Bounds);
 					penDraw.Dispose();
 					penDraw = null;
 					#endregion
@@ -985,7 +985,7 @@ namespace Janus.Windows.Schedule
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
                     penBackQuilt = new Pen(this.office2003.BorderColor);
-                    rc = Utils.DrawRectangle(graphics,penBackQuilt,rc);
+                    rc = JNSAD.a(graphics,penBackQuilt,rc);
                     penBackQuilt.Dispose();
                     penBackQuilt = null;
                     return;
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.Schedule
             Pen penBasicQuilt = null;
 
             if(this.BorderStyleFinal == Janus.Windows.Schedule.BorderStyle.Flat)
-                Utils.DrawRectangle(graphics, penBackQuilt, rc);
+                JNSAD.a(graphics, penBackQuilt, rc);
             else if (this.BorderStyleFinal != Janus.Windows.Schedule.BorderStyle.None)
             {
                 switch (this.BorderStyleFinal)
@@ -1209,15 +1209,15 @@ namespace Janus.Windows.Schedule
 				{
 					if (backgroundImageDrawMode == ImageDrawMode.Centered)
 					{
-						Utils.DrawBackgroundCenteredInRectangle(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						JNSAD.b(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Stretched)
 					{
-						Utils.DrawBackgroundStretchedInRectangle(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						JNSAD.c(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Tiled)
 					{
-						Utils.DrawBackgroundTiledInRectangle(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						JNSAD.a(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 				}
 				

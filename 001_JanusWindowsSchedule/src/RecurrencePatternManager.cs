@@ -105,7 +105,7 @@ namespace Janus.Windows.Schedule
                         if (tempDate.Day == 1) isFound = true;
                         if (isFound)
                         {
-                            mnDay = DateHelper.GetMonthlyOccurrDate(tempDate, pattern.DayOfWeek,
+                            mnDay = JNSAD.a(tempDate, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                             isFound = false;
                         }
@@ -135,7 +135,7 @@ namespace Janus.Windows.Schedule
                             {
                                 if (isFound && tempDate.Month == pattern.MonthOfYear)
                                 {
-                                    mnDay = DateHelper.GetMonthlyOccurrDate(tempDate, pattern.DayOfWeek,
+                                    mnDay = JNSAD.a(tempDate, pattern.DayOfWeek,
                                         pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                                     isFound = false;
                                 }
@@ -160,7 +160,7 @@ namespace Janus.Windows.Schedule
             // Both weekday numbers are made 1-based, from 1 to 7, so they compare on the same
             // scale.
             int dateVal = ((int)date.DayOfWeek) + 1;
-            int firstDay = (int)DateHelper.GetDay(firstDayOfWeek) + 1;
+            int firstDay = (int)JNSAD.a(firstDayOfWeek) + 1;
             int addDays = 0;
             if (dateVal > firstDay)
                 addDays =7- (dateVal - firstDay);
@@ -225,7 +225,7 @@ namespace Janus.Windows.Schedule
                                 {
                                     tDate = result.AddDays(c);
                                     c++;
-                                    ScheduleDayOfWeek weekDay= (ScheduleDayOfWeek) (DateHelper.GetDay(tDate.DayOfWeek));
+                                    ScheduleDayOfWeek weekDay= (ScheduleDayOfWeek) (JNSAD.a(tDate.DayOfWeek));
                                     bool isWorkDay = (workWeek & weekDay)==ScheduleDayOfWeek.None ? false: true;
                                     if (isWorkDays)
                                     {
@@ -245,7 +245,7 @@ namespace Janus.Windows.Schedule
                             // If this month's Nth weekday is still on or after the start day, this
                             // month counts as the first occurrence; otherwise counting starts one
                             // interval later.
-                            if (DateHelper.GetMonthlyOccurrDate(result, pattern.DayOfWeek,
+                            if (JNSAD.a(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day >= result.Day)
                             {
                                 result = new DateTime(result.Year, result.Month, 1).
@@ -256,7 +256,7 @@ namespace Janus.Windows.Schedule
                                 result = new DateTime(result.Year, result.Month, 1).
                                 AddMonths(pattern.Occurrences * pattern.Interval);
                             }
-                            return DateHelper.GetMonthlyOccurrDate(result, pattern.DayOfWeek,
+                            return JNSAD.a(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
 
                         case RecurrenceType.Monthly:
@@ -275,7 +275,7 @@ namespace Janus.Windows.Schedule
                             // Multiplies by Occurrences rather than Occurrences-1, unlike the
                             // MontNth branch above.
                             result = new DateTime(result.Year, result.Month, 1).AddYears(pattern.Occurrences * pattern.Interval);
-                            return DateHelper.GetMonthlyOccurrDate(result, pattern.DayOfWeek,
+                            return JNSAD.a(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
                         case RecurrenceType.Yearly:
                             for (int o = 1; o < pattern.Occurrences; o++)
@@ -292,7 +292,7 @@ namespace Janus.Windows.Schedule
                         case RecurrenceType.Weekly:
                             int countD = 0;
                             int dp = (int)result.DayOfWeek;
-                            int fd = (int)DateHelper.GetDay(firstDayOfWeek);
+                            int fd = (int)JNSAD.a(firstDayOfWeek);
                             // Number of days left in the start's week after the start day, which
                             // is 6 when the start falls on the first day of the week.
                             int addVal=6;
@@ -307,7 +307,7 @@ namespace Janus.Windows.Schedule
                             // straight to GetDay and is not wrapped.
                             for (int i = 0; i <= addVal; i++)
                             {
-                                if ((pattern.DayOfWeek & DateHelper.GetDay((DayOfWeek)val)) != 0)
+                                if ((pattern.DayOfWeek & JNSAD.a((DayOfWeek)val)) != 0)
                                 {
                                     countD++;
                                     if (countD == pattern.Occurrences)
@@ -325,7 +325,7 @@ namespace Janus.Windows.Schedule
                                 for (int d = 0; d < 7; d++)
                                 {
                                     DateTime wDate = tempDate.AddDays(d);
-                                    if ((pattern.DayOfWeek & DateHelper.GetDay(wDate.DayOfWeek)) != 0)
+                                    if ((pattern.DayOfWeek & JNSAD.a(wDate.DayOfWeek)) != 0)
                                     {
                                         result = wDate;
                                         countD++;
@@ -589,7 +589,7 @@ namespace Janus.Windows.Schedule
                     {
                         if (isFound)
                         {
-                            mnDay = DateHelper.GetMonthlyOccurrDate(tempDate, pattern.DayOfWeek,
+                            mnDay = JNSAD.a(tempDate, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                             isFound = false;
                         }
@@ -692,7 +692,7 @@ namespace Janus.Windows.Schedule
                         {
                             if (isFound && tempDate.Month==pattern.MonthOfYear)
                             {
-                                mnDay = DateHelper.GetMonthlyOccurrDate(tempDate, pattern.DayOfWeek,
+                                mnDay = JNSAD.a(tempDate, pattern.DayOfWeek,
                                     pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                                 isFound = false;
                             }
@@ -735,7 +735,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    ScheduleDayOfWeek tWeekDay = (ScheduleDayOfWeek) (DateHelper.GetDay(tempDate.DayOfWeek));
+                    ScheduleDayOfWeek tWeekDay = (ScheduleDayOfWeek) (JNSAD.a(tempDate.DayOfWeek));
                     bool isWorkDay =  (workWeek & tWeekDay)==ScheduleDayOfWeek.None?false:true;
                     if(pattern.DailyRecurrenceMode==DailyRecurrenceMode.WeekDays)
                         return isWorkDay;
@@ -747,13 +747,13 @@ namespace Janus.Windows.Schedule
         internal bool InWeeklyRecurrenceRange(DateTime tempDate, DateTime patternEndDate)
         {
             if (tempDate >= pattern.PatternStartDate && tempDate <= patternEndDate
-                && (DateHelper.GetDay(tempDate.DayOfWeek) & pattern.DayOfWeek) != 0)
+                && (JNSAD.a(tempDate.DayOfWeek) & pattern.DayOfWeek) != 0)
             {
                 // With Interval 1 every matching weekday in the span counts, so no week stepping
                 // is needed.
                 if (pattern.Interval == 1) return true;
                 int T= 0;
-                DateTime weekStart = DateHelper.GetWeekStart(pattern.PatternStartDate,pattern.DayOfWeek, tempDate);
+                DateTime weekStart = JNSAD.a(pattern.PatternStartDate,pattern.DayOfWeek, tempDate);
                 DateTime tempEndDate;
                 do
                 {

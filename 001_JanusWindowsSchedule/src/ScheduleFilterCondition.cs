@@ -707,31 +707,31 @@ namespace Janus.Windows.Schedule
                 case ConditionOperator.Equal:
                     // Only Equal passes the field's case-insensitivity flag, so NotEqual and the
                     // ordering operators may compare case differently.
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null, field.CompareIgnoreCase) == 0;
+                    return JNSAD.a(valueRow, value1, null, field.CompareIgnoreCase) == 0;
                 case ConditionOperator.NotEqual:
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null) != 0;
+                    return JNSAD.a(valueRow, value1, null) != 0;
                 case ConditionOperator.Between:
                     // Between includes both ends. For example, with values 1 and 5, both 1 and 5
                     // match and 6 does not. NotBetween is its exact complement.
-                    return (JanusSimple.CompareToObjectStatic(valueRow, value1, null) >= 0) && JanusSimple.CompareToObjectStatic(valueRow, value2, null) <= 0;
+                    return (JNSAD.a(valueRow, value1, null) >= 0) && JNSAD.a(valueRow, value2, null) <= 0;
                 case ConditionOperator.Contains:
-                    return JanusSimple.StringIndexOfIn(valueRow, value1);
+                    return JNSAD.a(valueRow, value1);
                 case ConditionOperator.EndsWith:
-                    return JanusSimple.StringEndsWithIn(valueRow, value1);
+                    return JNSAD.b(valueRow, value1);
                 case ConditionOperator.BeginsWith:
-                    return JanusSimple.StringBeginsWithIn(valueRow, value1);
+                    return JNSAD.c(valueRow, value1);
                 case ConditionOperator.GreaterThan:
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null) > 0;
+                    return JNSAD.a(valueRow, value1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null) >= 0;
+                    return JNSAD.a(valueRow, value1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null) < 0;
+                    return JNSAD.a(valueRow, value1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return JanusSimple.CompareToObjectStatic(valueRow, value1, null) <= 0;
+                    return JNSAD.a(valueRow, value1, null) <= 0;
                 case ConditionOperator.NotBetween:
-                    return (JanusSimple.CompareToObjectStatic(valueRow, value1, null) < 0) || (JanusSimple.CompareToObjectStatic(valueRow, value2, null) > 0);
+                    return (JNSAD.a(valueRow, value1, null) < 0) || (JNSAD.a(valueRow, value2, null) > 0);
                 case ConditionOperator.NotContains:
-                    return !JanusSimple.StringIndexOfIn(valueRow, value1);
+                    return !JNSAD.a(valueRow, value1);
                 // Operators not handled here make the condition fail.
                 default:
                     return false;
@@ -1024,7 +1024,7 @@ namespace Janus.Windows.Schedule
         {
             if (!(condition is ScheduleFilterCondition))
                 throw new ArgumentException();
-            AddCondition(OperatorConverter.ToLogicalOperator(logicalOperator), (ScheduleFilterCondition)condition);
+            AddCondition(JNSAI.a(logicalOperator), (ScheduleFilterCondition)condition);
         }
 
         IJanusFilterCondition IJanusFilterCondition.Clone()
@@ -1036,11 +1036,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return OperatorConverter.ToConditionOperator(this.conditionOperator);
+                return JNSAI.a(this.conditionOperator);
             }
             set
             {
-                ConditionOperator = OperatorConverter.ToConditionOperator(value);
+                ConditionOperator = JNSAI.a(value);
             }
         }
 
@@ -1100,11 +1100,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return OperatorConverter.ToLogicalOperator(this.logicalOperator);
+                return JNSAI.a(this.logicalOperator);
             }
             set
             {
-                LogicalOperator = OperatorConverter.ToLogicalOperator(value);
+                LogicalOperator = JNSAI.a(value);
             }
         }
 

@@ -453,9 +453,9 @@ namespace Janus.Windows.Schedule
             // Converts and stores the values as the runtime type of the field value, so later
             // evaluations reuse the converted values. A field value that cannot be converted makes
             // Convert.ChangeType throw.
-            if (!ConditionHelper.IsNull(m_value1) && !ConditionHelper.IsNull(objectField))
+            if (!JNSAD.a(m_value1) && !JNSAD.a(objectField))
                 m_value1 = Convert.ChangeType(m_value1, objectField.GetType());
-            if (!ConditionHelper.IsNull(m_value2) && !ConditionHelper.IsNull(objectField))
+            if (!JNSAD.a(m_value2) && !JNSAD.a(objectField))
                 m_value2 = Convert.ChangeType(m_value2, objectField.GetType());
 
             switch (m_conditionOperator)
@@ -481,33 +481,33 @@ namespace Janus.Windows.Schedule
                     return true;
                 case ConditionOperator.Equal:
                     // Only Equal honours the field's CompareIgnoreCase setting.
-                    return (ConditionHelper.Compare(objectField, m_value1, null, m_field.CompareIgnoreCase) == 0);
+                    return (JNSAD.a(objectField, m_value1, null, m_field.CompareIgnoreCase) == 0);
                 case ConditionOperator.NotEqual:
-                    return (ConditionHelper.Compare(objectField, m_value1, null) != 0);
+                    return (JNSAD.a(objectField, m_value1, null) != 0);
                 case ConditionOperator.Between:
                     // Between includes both ends. For example, with values 1 and 5 a field value
                     // of 5 matches.
-                    return (ConditionHelper.Compare(objectField, m_value1, null) >= 0 && ConditionHelper.Compare(objectField, m_value2, null) <= 0);
+                    return (JNSAD.a(objectField, m_value1, null) >= 0 && JNSAD.a(objectField, m_value2, null) <= 0);
                 case ConditionOperator.Contains:
-                    return ConditionHelper.Contains(objectField, m_value1);
+                    return JNSAD.a(objectField, m_value1);
                 case ConditionOperator.EndsWith:
-                    return ConditionHelper.EndsWith(objectField, m_value1);
+                    return JNSAD.b(objectField, m_value1);
                 case ConditionOperator.BeginsWith:
-                    return ConditionHelper.BeginsWith(objectField, m_value1);
+                    return JNSAD.c(objectField, m_value1);
                 case ConditionOperator.GreaterThan:
-                    return ConditionHelper.Compare(objectField, m_value1, null) > 0;
+                    return JNSAD.a(objectField, m_value1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return ConditionHelper.Compare(objectField, m_value1, null) >= 0;
+                    return JNSAD.a(objectField, m_value1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return ConditionHelper.Compare(objectField, m_value1, null) < 0;
+                    return JNSAD.a(objectField, m_value1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return ConditionHelper.Compare(objectField, m_value1, null) <= 0;
+                    return JNSAD.a(objectField, m_value1, null) <= 0;
                 case ConditionOperator.NotBetween:
                     // NotBetween matches only values outside both ends, the exact opposite of
                     // Between.
-                    return ConditionHelper.Compare(objectField, m_value1, null) < 0 || ConditionHelper.Compare(objectField, m_value2, null) > 0;
+                    return JNSAD.a(objectField, m_value1, null) < 0 || JNSAD.a(objectField, m_value2, null) > 0;
                 case ConditionOperator.NotContains:
-                    return (!ConditionHelper.Contains(objectField, m_value1));
+                    return (!JNSAD.a(objectField, m_value1));
             }
 
             // Any operator not listed above never matches.
@@ -558,11 +558,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return JanusHelper.ConvertConditionOperator(m_conditionOperator);
+                return JNSAI.a(m_conditionOperator);
             }
             set
             {
-                this.ConditionOperator = JanusHelper.ConvertConditionOperator(value);
+                this.ConditionOperator = JNSAI.a(value);
             }
         }
 
