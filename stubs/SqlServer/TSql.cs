@@ -450,7 +450,11 @@ namespace SqlServerStub
             {
                 p++; var s = new Stmt { Kind = "sql" }; string name = TableNameRaw(out bool temp);
                 List<string> cols;
+                identitySeed = null;
                 s.Sql = "CREATE " + (temp ? "TEMP " : "") + "TABLE " + Q(name) + " " + TableBody(name, out cols);
+                long seed;
+                if (identitySeed != null && long.TryParse(identitySeed, out seed) && seed != 1)
+                    s.Sql += "; INSERT INTO " + (temp ? "temp." : "") + "sqlite_sequence (name, seq) VALUES (" + Lit(name) + ", " + (seed - 1) + ")";
                 SkipOnClauses(); s.Vars = vars; return s;
             }
             if (Is("TABLE")) { p++; return AlterTable(); }
@@ -523,6 +527,8 @@ namespace SqlServerStub
             }
         }
 
+        string identitySeed; // IDENTITY(seed, ...) of the table just read
+
         /// <summary>( column definitions and constraints ) of CREATE TABLE / DECLARE @t TABLE in SQLite form.</summary>
         string TableBody(string table, out List<string> colNames)
         {
@@ -562,7 +568,7 @@ namespace SqlServerStub
                     {
                         identity = name; string seed = null;
                         if (AcceptOp("(")) { seed = Cur.S; p++; if (AcceptOp(",")) p++; ExpectOp(")"); }
-                        if (seed != null && seed != "1") extra.Append(" /*seed " + seed + "*/");
+                        identitySeed = seed;
                         continue;
                     }
                     if (Accept("CONSTRAINT")) { Ident(); continue; }
