@@ -559,7 +559,7 @@ namespace Janus.Windows.TimeLine
 
 		internal void b( RowInfo row )
 		{
-			TimeLineGroupRow selectedGroup = selectedItems.a( row.Node.b() );
+			TimeLineGroupRow selectedGroup = selectedItems.a( row.Node.Item );
 			if ( allowMultiSelect )
 			{
 				// ModifierKeys is compared with ==, so only Ctrl alone or Alt alone counts;
@@ -580,7 +580,7 @@ namespace Janus.Windows.TimeLine
 							// A group row qualifies when its Group.Index equals row.c() and
 							// Utilities.CompareForGrouping reports its Value equal to row.a().b(). Every such row is
 							// passed to a, so several can be added in one call.
-							if ( Utilities.CompareForGrouping( r.Value, row.Node.b(), null, true ) == 0 )
+							if ( Utilities.CompareForGrouping( r.Value, row.Node.Item, null, true ) == 0 )
 							{
 								r.a( row );
 								this.a( r );
@@ -614,7 +614,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( r.Group.Index == row.GroupIndex )
 				{
-					if ( Utilities.CompareForGrouping( r.Value, row.Node.b(), null, true ) == 0 )
+					if ( Utilities.CompareForGrouping( r.Value, row.Node.Item, null, true ) == 0 )
 					{
 						r.a( row );
 						this.a( r );

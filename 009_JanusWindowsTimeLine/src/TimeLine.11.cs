@@ -439,9 +439,9 @@ namespace Janus.Windows.TimeLine
 				}
 				else if (currentRow.NodeIndex >= topRow.NodeIndex)
 				{
-					if (currentRow.Type == RowType.Group)
+					if (currentRow.RowType == RowType.Group)
 					{
-						rowProperties = groups[currentRow.ParentRow.ItemGroup.Level];
+						rowProperties = groups[currentRow.Parent.ItemGroup.Level];
 						PaintGroupRow(g, ClientRectangle, rowTop, currentRow, 
 							stringFormat, previousRow, groupRowIsThemed, 
 							visualStyleGroupRow, rowProperties, defaultGroupRowStyle, viewRectangle);
@@ -451,11 +451,11 @@ namespace Janus.Windows.TimeLine
 						// Inner rows are indented by groupIndent pixels per level.
 						int left = this.ClientRectangle.Left + (groupIndent * currentRow.InnerRowLevel);
 						//Dibujar RowHeader
-						if (currentRow.ParentRow != null)
+						if (currentRow.Parent != null)
 						{
 							if (currentRow.Bounds.IsEmpty == false)
 							{
-								PaintRowHeader(g, rowTop, startingY, currentRow, currentRow.ParentRow, previousRow, stringFormat, rowHeaderIsThemed, visualStyleRowHeader, defaultRowHeaderStyle, viewRectangle);
+								PaintRowHeader(g, rowTop, startingY, currentRow, currentRow.Parent, previousRow, stringFormat, rowHeaderIsThemed, visualStyleRowHeader, defaultRowHeaderStyle, viewRectangle);
 							}
 						}
 
@@ -475,7 +475,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else //no visible so (Empty): 
 				{
-					if (currentRow.ParentRow != null)
+					if (currentRow.Parent != null)
 					{
 						// maxY is how many row steps this header row spans. Example: RowHeight 20
 						// and bounds height 57 give maxY 3. With this row at number 5 and topRow at
@@ -486,12 +486,12 @@ namespace Janus.Windows.TimeLine
 						{
 							rowTop -= ((topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1));
 							//Dibujar RowHeader
-							if (currentRow.ParentRow != null)
+							if (currentRow.Parent != null)
 							{
 								if (currentRow.Bounds.IsEmpty == false)
 								{
 									PaintRowHeader(g, rowTop, startingY, currentRow, 
-										currentRow.ParentRow, previousRow, 
+										currentRow.Parent, previousRow, 
 										stringFormat, rowHeaderIsThemed, visualStyleRowHeader,
 										defaultGroupRowStyle, viewRectangle);
 								}
@@ -505,7 +505,7 @@ namespace Janus.Windows.TimeLine
 
 			// A closing line is drawn under the last painted row only when groups exist and that
 			// row is a record row.
-			if (previousRow != null && Groups.Count > 0 && previousRow.Type == RowType.Record)
+			if (previousRow != null && Groups.Count > 0 && previousRow.RowType == RowType.Record)
 			{
 				if (groupRowIsThemed)
 				{
@@ -847,9 +847,9 @@ namespace Janus.Windows.TimeLine
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
 				RowInfo parentRow = GetRowInfo(item.GroupRow);
-				if (parentRow != null && parentRow.Type == RowType.Record && parentRow.ParentRow.RowInfo != null)
+				if (parentRow != null && parentRow.RowType == RowType.Record && parentRow.Parent.RowInfo != null)
 				{
-					parentRow = parentRow.ParentRow.RowInfo;
+					parentRow = parentRow.Parent.RowInfo;
 				}
 				return this.GetGroupRow(item.GetValue(Groups[groups.Count - 1].Field), groups.Count - 1, parentRow);
 			}
@@ -887,14 +887,14 @@ namespace Janus.Windows.TimeLine
 			RowInfo parentrow)
 		{
 			// A Grid row is treated as having no parent.
-			if (parentrow != null && parentrow.Type == RowType.Grid)
+			if (parentrow != null && parentrow.RowType == RowType.Grid)
 			{
 				parentrow = null;
 			}
 			object parentValue = null;
 			if (parentrow != null)
 			{
-				parentValue = parentrow.ParentRow.Value;
+				parentValue = parentrow.Parent.Value;
 			}
 			RowInfo parentRowInfo = null;
 			if (parentrow != null)

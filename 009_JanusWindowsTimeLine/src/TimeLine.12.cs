@@ -24,7 +24,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
-			RowInfoCollection collection = jnsq.Node.b();
+			RowInfoCollection collection = jnsq.Node.Item;
 			int num = group.Index;
 			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
 			

@@ -1023,12 +1023,12 @@ namespace Janus.Windows.TimeLine
                 listManager.RemoveAt(item.rowIndex);
                 if (rowCache != null)
                 {
-                    RowNode row = rowCache.b(item.rowIndex);
+                    RowNode row = rowCache.FindByChildIndex(item.rowIndex);
                     if (row != null)
                     {
-                        rowCache.b(row);
-                        row.apx();
-                        groupBuilder.apv();
+                        rowCache.Remove(row);
+                        row.RemoveFromParent();
+                        groupBuilder.RefreshIndex();
                     }
                 }
                 listManager.EndCurrentEdit();
@@ -1111,18 +1111,18 @@ namespace Janus.Windows.TimeLine
                 handleItemChanged = false;
                 if (rowCache != null)
                 {
-                    RowNode row = rowCache.a(item.indexInCollection);
-                    if (row != null && (!row.apw() || groups.Count <= 0))
+                    RowNode row = rowCache.FindByIndex(item.indexInCollection);
+                    if (row != null && (!row.FitsParentGroup() || groups.Count <= 0))
                     {
-                        row.apx();
+                        row.RemoveFromParent();
                         row.a(groupBuilder);
                         if (groups.Count <= 0)
                         {
-                            groupBuilder.Children.c(row);
+                            groupBuilder.Children.Add(row);
                         }
                         else
                         {
-                            groupBuilder.Children.d(row);
+                            groupBuilder.Children.AddItem(row);
                         }
                     }
                 }
@@ -1141,20 +1141,20 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            RowNode row = rowCache.a(index);
+            RowNode row = rowCache.FindByIndex(index);
             // A row is refreshed when apw() is false or when there are no groups. Without groups
             // it goes back through c, and with groups through d, as in AddItemRow.
-            if (row != null && (!row.apw() || groups.Count <= 0))
+            if (row != null && (!row.FitsParentGroup() || groups.Count <= 0))
             {
-                row.apx();
+                row.RemoveFromParent();
                 row.a(groupBuilder);
                 if (groups.Count <= 0)
                 {
-                    groupBuilder.Children.c(row);
+                    groupBuilder.Children.Add(row);
                 }
                 else
                 {
-                    groupBuilder.Children.d(row);
+                    groupBuilder.Children.AddItem(row);
                 }
             }
             if (FilterConditionApplied != null)
@@ -1231,14 +1231,14 @@ namespace Janus.Windows.TimeLine
                 RowNode row = new RowNode(groupBuilder, RowType.Record, item, false);
                 if (groups.Count > 0)
                 {
-                    rowCache.a(row);
-                    groupBuilder.Children.d(row);
+                    rowCache.Add(row);
+                    groupBuilder.Children.AddItem(row);
                 }
                 else
                 {
-                    groupBuilder.Children.c(row);
+                    groupBuilder.Children.Add(row);
                 }
-                groupBuilder.apv();
+                groupBuilder.RefreshIndex();
             }
         }
 
@@ -1261,7 +1261,7 @@ namespace Janus.Windows.TimeLine
                     if (e.ListChangedType == ListChangedType.ItemMoved && e.OldIndex >= 0)
                     {
                         layoutItems.a(e.OldIndex, e.NewIndex);
-                        groupBuilder.apv();
+                        groupBuilder.RefreshIndex();
                         K();
                         break;
                     }
@@ -1307,12 +1307,12 @@ namespace Janus.Windows.TimeLine
                             TimeLineItem deletedItem = layoutItems[e.NewIndex];
                             if (rowCache != null)
                             {
-                                RowNode row = rowCache.b(e.NewIndex);
+                                RowNode row = rowCache.FindByChildIndex(e.NewIndex);
                                 if (row != null)
                                 {
-                                    rowCache.b(row);
-                                    row.apx();
-                                    groupBuilder.apv();
+                                    rowCache.Remove(row);
+                                    row.RemoveFromParent();
+                                    groupBuilder.RefreshIndex();
                                 }
                             }
                             items.d(deletedItem);

@@ -33,7 +33,7 @@ namespace Janus.Windows.TimeLine
             if (groups.Count > 0 && groupBuilder != null)
             {
                 TimeLineGroupRow groupRow = null;
-                foreach (RowNode c in groupBuilder.ChildRows)
+                foreach (RowNode c in groupBuilder.Children)
                 {
                     if (c.Type == RowType.Group)
                     {
@@ -81,9 +81,9 @@ namespace Janus.Windows.TimeLine
                     // groups as a null value instead of throwing.
                     item.CachedFieldValues.SetValue(this.GetItemFieldValue(item, g.Field), g._index);
                 }
-                this.groupBuilder.ChildRows.Add(_parentRow);
+                this.groupBuilder.Children.Add(_parentRow);
             }
-            _g = groupBuilder.ChildRows;
+            _g = groupBuilder.Children;
             if (tierRenderer != null)
             {
                 tierRenderer.Clear();
@@ -94,14 +94,14 @@ namespace Janus.Windows.TimeLine
             }
             // Sorting runs after all record rows are added and before formatting, which walks
             // ChildRows in their final order.
-            groupBuilder.ChildRows.AddSortRows();
+            groupBuilder.Children.AddSortRows();
             this._sourceGroupRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
             Graphics g1 = this.CreateGraphics();
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
             // is in place when FormatDataRows runs.
             this.InitializeValueLists();
-            this.FormatDataRows(g1, groupBuilder.ChildRows, _sourceGroupRow);
+            this.FormatDataRows(g1, groupBuilder.Children, _sourceGroupRow);
             g1.Dispose();
             g1 = null;
             // Needs tierRenderer, which the steps above fill.
@@ -258,7 +258,7 @@ namespace Janus.Windows.TimeLine
             }
             foreach (RowInfo gr in tierRenderer)
             {
-                if (gr.Type == RowType.Group)
+                if (gr.RowType == RowType.Group)
                 {
                     gr.GroupRow.Expanded = true;
                 }
@@ -279,7 +279,7 @@ namespace Janus.Windows.TimeLine
             }
             foreach (RowInfo gr in tierRenderer)
             {
-                if (gr.Type == RowType.Group)
+                if (gr.RowType == RowType.Group)
                 {
                     gr.GroupRow.Expanded = false;
                 }
@@ -299,7 +299,7 @@ namespace Janus.Windows.TimeLine
             }
             foreach (RowInfo gr in tierRenderer)
             {
-                if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
+                if ((gr.RowType == RowType.Group) && (gr.GroupRow.Group == group))
                 {
                     gr.GroupRow.Expanded = false;
                 }
@@ -315,7 +315,7 @@ namespace Janus.Windows.TimeLine
             }
             foreach (RowInfo gr in tierRenderer)
             {
-                if ((gr.Type == RowType.Group) && (gr.GroupRow.Group == group))
+                if ((gr.RowType == RowType.Group) && (gr.GroupRow.Group == group))
                 {
                     gr.GroupRow.Expanded = true;
                 }
@@ -340,7 +340,7 @@ namespace Janus.Windows.TimeLine
             int lastGroupIndex = 0;
             foreach (RowInfo gr in tierRenderer)
             {
-                if (gr.Type == RowType.Group)
+                if (gr.RowType == RowType.Group)
                 {
                     if (visible || gr.GroupRow.Group._index <= lastGroupIndex)
                     {
@@ -375,7 +375,7 @@ namespace Janus.Windows.TimeLine
                         }
                     }
                 }
-                else if (visible && gr.Type == RowType.Record)
+                else if (visible && gr.RowType == RowType.Record)
                 {
                     gr.DisplayedIndex = indexedGroupRows.Count;
                     indexedGroupRows.Add(gr);
@@ -386,7 +386,7 @@ namespace Janus.Windows.TimeLine
             // display all data
             if (groups.Count == 0)
             {
-                foreach (RowNode childRow in groupBuilder.ChildRows)
+                foreach (RowNode childRow in groupBuilder.Children)
                 {
                     childRow.JQ.DisplayedIndex = 0;
                     indexedItemRows.Add(childRow.JQ);

@@ -313,7 +313,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (item.Type == RowType.Group)
 				{
-					row = new TimeLineGroupRow(item.Group, item.b(), item.Children, item, this, pj);
+					row = new TimeLineGroupRow(item.Group, item.Item, item.Children, item, this, pj);
 					hs.Add(row);
 					Initialize_Groups(item.Children, hs, row);
 				}
@@ -327,12 +327,12 @@ namespace Janus.Windows.TimeLine
 		{
 			// Only the innermost level lays out records; hr is the group's indent level, or 0 when
 			// there is no group.
-			if (kc.a() == null)
+			if (kc.Group == null)
 			{
 				//If we are in the innermost group
 				if (mc.Node.Group != null)
 				{
-					Record_Collect(kc, g, mc, mc.Node.Group.ail);
+					Record_Collect(kc, g, mc, mc.Node.Group.Index);
 				}
 				else
 				{
@@ -346,7 +346,7 @@ namespace Janus.Windows.TimeLine
 				foreach (RowNode schim in kc)
 				{
 					ass = new RowInfo(RowType.Group, schim, mc);
-					ass.GroupIndex = kc.a().ail;
+					ass.GroupIndex = kc.Group.Index;
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
@@ -706,7 +706,7 @@ namespace Janus.Windows.TimeLine
 						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
-							TimeLineGroupRow jCourse = this.a(dt.Node.b(), hr, dt.a());
+							TimeLineGroupRow jCourse = this.a(dt.Node.Item, hr, dt.a());
 							jZw.a(jCourse);
 						}
 						JNSS Dn = wUnavailable.a();

@@ -699,7 +699,7 @@ namespace Janus.Windows.TimeLine
 				for (int i = items.Count - 1; i >= 0; i--)
 				{
 					bool isCurrentItemParent = true;
-					RowNode item = items.c(i);
+					RowNode item = items[i];
 
 					if (currentItem == null)
 					{
@@ -1086,7 +1086,7 @@ namespace Janus.Windows.TimeLine
 				for (int i = items.Count - 1; i >= 0; i--)
 				{
 					bool isCurrentItemParent = true;
-					RowNode item = items.c(i);
+					RowNode item = items[i];
 
 					if (currentItem == null)
 					{
@@ -1547,7 +1547,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (areaResult.RowType == RowType.Group)
 					{
-						return this.a(areaResult.Node.b(), areaResult.c(), areaResult.a());
+						return this.a(areaResult.Node.Item, areaResult.c(), areaResult.a());
 					}
 					else
 					{
@@ -1558,7 +1558,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (areaResult.RowType == RowType.Group)
 							{
-								return this.a(areaResult.Node.b(), areaResult.c(), areaResult.a());
+								return this.a(areaResult.Node.Item, areaResult.c(), areaResult.a());
 							}
 							areaResult = areaResult.Parent;
 						}

@@ -32,15 +32,15 @@ namespace Janus.Windows.TimeLine
             // client that hits no row reports GroupIndent.
             if (this.ClientRectangle.Contains(x, y))
             {
-                if (MiddleTier.Rectangle.Contains(x, y))
+                if (MiddleTier.Bounds.Contains(x, y))
                 {
                     return TimeLineArea.MiddleTier;
                 }
-                if (BottomTier.Rectangle.Contains(x, y))
+                if (BottomTier.Bounds.Contains(x, y))
                 {
                     return TimeLineArea.BottomTier;
                 }
-                if (TopTier.Rectangle.Contains(x, y))
+                if (TopTier.Bounds.Contains(x, y))
                 {
                     return TimeLineArea.TopTier;
                 }
@@ -325,11 +325,11 @@ namespace Janus.Windows.TimeLine
 			// Points left of the time area, or on any tier header, never hit an item.
 			if (x<this.GetOffsetLeft(ClientRectangle.Left))
 				return null;
-			if (MiddleTier.Rectangle.Contains(x,y))
+			if (MiddleTier.Bounds.Contains(x,y))
 				return null;
-			if (BottomTier.Rectangle.Contains(x,y))
+			if (BottomTier.Bounds.Contains(x,y))
 				return null;
-			if (TopTier.Rectangle.Contains(x,y))
+			if (TopTier.Bounds.Contains(x,y))
 				return null;
 
 			// Scans from the end, so with overlapping rectangles the item later in m_items wins.
@@ -1136,7 +1136,7 @@ namespace Janus.Windows.TimeLine
 					boundsDiffRange.End = endTime.AddSeconds(this.HOffsetDiff(false));
 					boundsDiffRange.Start = boundsStartTime;
 				}
-				this.Invalidate(this.BottomTier.Rectangle );
+				this.Invalidate(this.BottomTier.Bounds );
 				return;
 			}
 			TimeLineItem overitem = GetItemAt(e.X,e.Y);

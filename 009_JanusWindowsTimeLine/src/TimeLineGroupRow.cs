@@ -339,7 +339,7 @@ namespace Janus.Windows.TimeLine
 						return items.Count;
 
 					foreach (RowNode node in items)
-						if (filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition.Evaluate(node.Record))
 							cnt++;
 
 					return cnt;
@@ -352,9 +352,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (!Utilities.IsNull(val))
 							{
@@ -379,9 +379,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (!Utilities.IsNull(val))
 							{
@@ -408,9 +408,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach(RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (Utilities.IsNumeric(val))
 							{
@@ -431,9 +431,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (Utilities.IsNumeric(val))
 							{
@@ -451,9 +451,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (!Utilities.IsNull(val))
 								cnt++;
@@ -471,9 +471,9 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.GetTimeLineItem()))
+						if (filterCondition == null || filterCondition.Evaluate(node.Record))
 						{
-							val = node.GetTimeLineItem().GetValue(field);
+							val = node.Record.GetValue(field);
 
 							if (Utilities.IsNumeric(val))
 							{
@@ -577,8 +577,8 @@ namespace Janus.Windows.TimeLine
 			else
 			{
 				foreach (RowNode node in this.nodes)
-                    if (node.GetTimeLineItem() != null)
-					    items.Add(node.GetTimeLineItem());
+                    if (node.Record != null)
+					    items.Add(node.Record);
 			}
 		}
 

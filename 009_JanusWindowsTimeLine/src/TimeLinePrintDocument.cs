@@ -795,12 +795,12 @@ namespace Janus.Windows.TimeLine
                 {
                     // A group at the same level or shallower than the last one is a sibling or an
                     // ancestor, so it prints even under a collapsed group.
-                    if (expanded || PrintCollapsedRows || row.Node.Group.ail <= lastLevel)
+                    if (expanded || PrintCollapsedRows || row.Node.Group.Index <= lastLevel)
                     {
                         row.NodeIndex = printedRows.Count;
                         // When the last group level is shown as a row header, its group rows
                         // become headers beside the records, not rows of their own.
-                        if (row.Node.Group.ail != TimeLine.Groups.Count - 1 || !TimeLine.ShowLastGroupAsRowHeader)
+                        if (row.Node.Group.Index != TimeLine.Groups.Count - 1 || !TimeLine.ShowLastGroupAsRowHeader)
                         {
                             printedRows.Add(row);
                             expanded = row.Node.Expanded;
@@ -809,7 +809,7 @@ namespace Janus.Windows.TimeLine
                         {
                             expanded = true;
                         }
-                        lastLevel = row.Node.Group.ail;
+                        lastLevel = row.Node.Group.Index;
                         // Items under a leaf group are listed and tagged with the current printed
                         // row count.
                         if (row.Node.a().a() == null && (expanded || printCollapsedRows))
@@ -848,11 +848,11 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void AddGroupRows(System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.RowNodeCollection nodes, Janus.Windows.TimeLine.Internal.RowInfo parent)
         {
-            if (nodes.a() == null)
+            if (nodes.Group == null)
             {
                 if (parent.Node.a() != null)
                 {
-                    AddItemRows(nodes, g, parent, parent.Node.Group.ail);
+                    AddItemRows(nodes, g, parent, parent.Node.Group.Index);
                     return;
                 }
                 AddItemRows(nodes, g, parent, 0);
@@ -862,7 +862,7 @@ namespace Janus.Windows.TimeLine
             {
                 Janus.Windows.TimeLine.Internal.RowInfo groupRow;
                 groupRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Group, node, parent);
-                groupRow.GroupIndex = nodes.a().ail;
+                groupRow.GroupIndex = nodes.Group.Index;
                 rows.a(groupRow);
                 if (node.a() != null)
                 {
@@ -1065,7 +1065,7 @@ namespace Janus.Windows.TimeLine
                         newRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Record, level, parent);
                         if (hasRowHeaders && parent != null)
                         {
-                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.b(), level, parent.a());
+                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.Item, level, parent.a());
                             newRow.a(groupRow);
                         }
                         JNSS newLane = lanes.a();
@@ -1574,7 +1574,7 @@ namespace Janus.Windows.TimeLine
                     {
                         if (row.RowType == RowType.Group)
                         {
-                            group = TimeLine.Groups[row.Node.Group.ail];
+                            group = TimeLine.Groups[row.Node.Group.Index];
                             PaintGroupRow(g, area, top, row, stringFormat, previousRow, group, groupStyle, bounds);
                         }
                         else
@@ -1651,7 +1651,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="area">Page to draw in.</param>
         private void PaintGroupRow(System.Drawing.Graphics g, System.Drawing.Rectangle area, int top, Janus.Windows.TimeLine.Internal.RowInfo row, System.Drawing.StringFormat stringFormat, Janus.Windows.TimeLine.Internal.RowInfo previousRow, TimeLineGroup group, TimeLineFormatStyle groupStyle, System.Drawing.Rectangle bounds)
         {
-            object value = row.Node.b();
+            object value = row.Node.Item;
             int level = group.Index;
             TimeLineGroupRow groupRow = timeLine.a(value, level, row.a());
             int left = area.Left + timeLine.GroupIndent * level;

@@ -207,7 +207,7 @@ namespace Janus.Windows.TimeLine.Internal
 			foreach (RowNode node in innerList)
 			{
 				groupMatch =
-					Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.ail), node.Item, null,
+					Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.Index), node.Item, null,
 								 this.Group.GroupInterval) == 0;
 
 				if (groupMatch)
@@ -223,7 +223,7 @@ namespace Janus.Windows.TimeLine.Internal
 				bool expanded = true;
 				// The last group level uses the row-header mode when the last group is shown as a
 				// row header.
-				if(this.associatedGroup.ail == this.parentNode.Tree.Groups.Count-1 && this.parentNode.Tree.ShowLastGroupAsRowHeader == true)
+				if(this.associatedGroup.Index == this.parentNode.Tree.Groups.Count-1 && this.parentNode.Tree.ShowLastGroupAsRowHeader == true)
 				{
 					expanded = this.parentNode.Tree.RowHeaderGroupMode == GroupMode.Expanded;
 				}
@@ -235,7 +235,7 @@ namespace Janus.Windows.TimeLine.Internal
 				RowNode groupRow = this.CreateGroupRow(row.Record.GetValue(this.associatedGroup.Field), expanded);
 				// Every level but the last gets the next group for its child collection, so the
 				// nesting depth matches the group count.
-				if (this.associatedGroup.ail < this.parentNode.Tree.Groups.Count -1)
+				if (this.associatedGroup.Index < this.parentNode.Tree.Groups.Count -1)
 				{
 					groupRow.Children.associatedGroup = this.parentNode.Tree.Groups[
 							this.associatedGroup.Index+1];
@@ -245,7 +245,7 @@ namespace Janus.Windows.TimeLine.Internal
 				bool done = false;
 				for (int cont = 0; cont < this.innerList.Count; cont++)
 				{
-					c = Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.ail), this[cont].Item, null, this.Group.GroupInterval);
+					c = Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.Index), this[cont].Item, null, this.Group.GroupInterval);
 					// Flips the comparison for descending groups so the same "insert before first
 					// c <= 0" rule applies.
 					if (this.associatedGroup.SortOrder == SortOrder.Descending)
@@ -307,7 +307,7 @@ namespace Janus.Windows.TimeLine.Internal
 						childList.TrimToSize();
 
 					bool expanded = false;
-					if(group.ail == this.parentNode.Tree.Groups.Count - 1 && this.parentNode.Tree.ShowLastGroupAsRowHeader == true)
+					if(group.Index == this.parentNode.Tree.Groups.Count - 1 && this.parentNode.Tree.ShowLastGroupAsRowHeader == true)
 					{
 						expanded = this.parentNode.Tree.l() == GroupMode.Expanded;
 					}
