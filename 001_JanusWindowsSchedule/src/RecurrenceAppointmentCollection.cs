@@ -67,7 +67,7 @@ namespace Janus.Windows.Schedule
         {
             foreach (ScheduleAppointment candidate in this)
             {
-                if (candidate.RecurrencePattern.Identifier.Equals(appointment))
+                if (candidate.RecurrencePattern.GetID().Equals(appointment))
                     return candidate;
             }
 

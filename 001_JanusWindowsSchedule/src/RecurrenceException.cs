@@ -35,8 +35,8 @@ namespace Janus.Windows.Schedule
                 if (pv != null)
                 {
                     appointment = new ScheduleAppointment();
-                    appointment.Linked(this);
-                    appointment.aState = RecurrenceState.Exception;
+                    appointment.SetException(this);
+                    appointment.recurrenceState = RecurrenceState.Exception;
                     pv.DeserializeObject(appointment);
                 }
             }
@@ -83,7 +83,7 @@ namespace Janus.Windows.Schedule
             get
             {
                 if (this.RecurrencePattern != null)
-                    return this.RecurrencePattern.Identifier;
+                    return this.RecurrencePattern.GetID();
                
                 return guid;
             }
@@ -123,7 +123,7 @@ namespace Janus.Windows.Schedule
                 {
                     this.deleted = value;
                     if (appointment != null)
-                        appointment.Changed();
+                        appointment.ValuesChanged();
                 }
             }
         }
@@ -217,7 +217,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal void Add(RecurrenceException exception)
         {
-            exception.Appointment.aState = RecurrenceState.Exception;
+            exception.Appointment.recurrenceState = RecurrenceState.Exception;
             this.List.Add(exception);
 
         }

@@ -2,6 +2,12 @@ namespace Janus.Windows.Schedule
 {
 	public partial class RecurrencePattern
 	{
+		// The messages of the checks the pattern's setters make.
+		private const string DayOfMonthException = "DayOfMonth must be a value from 1 to 31.";
+		private const string MonthException = "MonthOfYear must be a value from 1 to 12.";
+		private const string TimeException = "The StartTime of the pattern can not be after its EndTime.";
+		private const string ArgumentTimeException = "The PatternStartDate can not be after the PatternEndDate.";
+
 		/// <summary>The names a pattern's values are written under in a layout.</summary>
 		internal static class JNSW
 		{

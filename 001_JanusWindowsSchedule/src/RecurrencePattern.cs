@@ -175,7 +175,7 @@ namespace Janus.Windows.Schedule
 				{
 					RecurrenceException r = new RecurrenceException(newMasterAppointment, rp, re.OriginalDate);
 					r.Deleted = re.Deleted;
-					rp.exceptions.AddInternal(r);
+					rp.exceptions.Add(r);
 				}
 			}
 
@@ -291,8 +291,8 @@ namespace Janus.Windows.Schedule
 		/// that represents the scheduled instances of the pattern.</returns>
 		public ScheduleAppointment[] GetOccurrences(DateRange range)
 		{
-			JNSQ appointmentOccurrenceprovider = new JNSQ(this);
-			return appointmentOccurrenceprovider.GetAppointments(range);
+			RecurrencePatternManager appointmentOccurrenceprovider = new RecurrencePatternManager(this);
+			return appointmentOccurrenceprovider.GetAppointment(range);
 		}
 		
 		/// <summary>
@@ -621,16 +621,16 @@ namespace Janus.Windows.Schedule
 					if(MasterAppointment != null)
 					{
 						// update the start date and end date according to the current occurrence day
-						JNSQ appointmentOccurrenceprovider = new JNSQ(this);
+						RecurrencePatternManager appointmentOccurrenceprovider = new RecurrencePatternManager(this);
 						// The master's start date may not be a valid occurrence day for the new
 						// pattern, so it is moved to the day the provider returns, keeping the
 						// pattern's start and end times.
-						System.DateTime occurrenceStartDate = appointmentOccurrenceprovider.UpdateReferenceDate(MasterAppointment.StartTime.Date);
+						System.DateTime occurrenceStartDate = appointmentOccurrenceprovider.FindNext(MasterAppointment.StartTime.Date);
 						if(MasterAppointment.StartTime.Date != occurrenceStartDate)
 						{
 							MasterAppointment.Move(occurrenceStartDate.Add(StartTime), occurrenceStartDate.Add(EndTime));
 						}						
-						MasterAppointment.Refresh(AppointmentChange.RecurrencePattern);
+						MasterAppointment.NotifyAppointmentChanges(AppointmentChange.RecurrencePattern);
 					}					
 					// Appointments are refreshed even with no master, as long as a schedule is
 					// reachable.
@@ -647,9 +647,9 @@ namespace Janus.Windows.Schedule
 		{
 			// Calc default values for monthly patterns
 			dayOfMonth = date.Day;
-			dayOfWeek = JNSAD.GetScheduleDayOfWeek(date.DayOfWeek);
+			dayOfWeek = JNSAD.a(date.DayOfWeek);
 			monthOfYear = date.Month;
-			occurrenceInMonth = JNSAD.GetOccurrence(date, dayOfWeek);
+			occurrenceInMonth = JNSAD.aze(date, dayOfWeek);
 		}
 		
 		internal string RecurrencePatternSerialized()

@@ -350,8 +350,8 @@ namespace Janus.Windows.Schedule
             DateTime currentDate = DateTime.Now.Subtract
                 (pattern.MasterAppointment.Reminder.ReminderInterval);
             DateTime startDate = pattern.PatternStartDate;
-            if(pattern.RecurrenceStartDate > startDate)
-                startDate = pattern.RecurrenceStartDate;
+            if(pattern.ModifiedDate > startDate)
+                startDate = pattern.ModifiedDate;
             ScheduleAppointment[] appointments = this.GetAppointment(new DateRange(
                 startDate.Date, currentDate.Date.AddDays(1)), false);
 
@@ -518,7 +518,7 @@ namespace Janus.Windows.Schedule
                     ScheduleAppointment occurrence = (ScheduleAppointment)appointments[i];
                     // Each occurrence is linked back to the master appointment before it is
                     // returned.
-                    occurrence.Linked(pattern.MasterAppointment);
+                    occurrence.SetParentAppointment(pattern.MasterAppointment);
                     retAppointment.SetValue(occurrence, i);
                 }
 

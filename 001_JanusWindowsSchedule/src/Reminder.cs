@@ -73,7 +73,7 @@ namespace Janus.Windows.Schedule
 
     private void OnChanged(bool recurrenceDimension, bool collection)
     {
-      this.appointment.a(recurrenceDimension, collection);
+      this.appointment.ApplyChanges(recurrenceDimension, collection);
     }
 
     /// <summary>
@@ -167,9 +167,9 @@ namespace Janus.Windows.Schedule
     private bool ApplyToRecurrence()
     {
       DateTime dateTime = this.appointment.StartTime - this.ReminderInterval;
-      if (!(dateTime <= DateTime.Now) || !(dateTime >= this.appointment.RecurrencePattern.a()))
+      if (!(dateTime <= DateTime.Now) || !(dateTime >= this.appointment.RecurrencePattern.ModifiedDate))
         return true;
-      this.appointment.RecurrencePattern.a(dateTime);
+      this.appointment.RecurrencePattern.ModifiedDate = dateTime;
       return false;
     }
 
@@ -185,7 +185,7 @@ namespace Janus.Windows.Schedule
           return;
         // Handlers can veto the change before the field is touched.
         AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderEnabled, (object) value);
-        this.appointment.GetStartTimeOfDay(e);
+        this.appointment.OnBeforeAppointmentChanges(e);
         if (e.Cancel)
           return;
         this.enabled = value;
@@ -198,7 +198,7 @@ namespace Janus.Windows.Schedule
         this.OnChanged(recurrenceDimension, false);
         // Turning the reminder on or off always clears any snooze.
         this.snoozed = false;
-        this.appointment.GetStartTimeOfDay(AppointmentChange.ReminderEnabled);
+        this.appointment.NotifyAppointmentChanges(AppointmentChange.ReminderEnabled);
       }
     }
 
@@ -236,7 +236,7 @@ namespace Janus.Windows.Schedule
         if (this.reminderInterval == value)
           return;
         AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderInterval, (object) value);
-        this.appointment.GetStartTimeOfDay(e);
+        this.appointment.OnBeforeAppointmentChanges(e);
         if (e.Cancel)
           return;
         // The value stored is the proposed value from the event args, not the value that was
@@ -244,7 +244,7 @@ namespace Janus.Windows.Schedule
         TimeSpan timeSpan = (TimeSpan) e.ProposedValue;
         this.reminderInterval = timeSpan;
         this.OnChanged(true, false);
-        this.appointment.GetStartTimeOfDay(AppointmentChange.ReminderInterval);
+        this.appointment.NotifyAppointmentChanges(AppointmentChange.ReminderInterval);
       }
     }
   }

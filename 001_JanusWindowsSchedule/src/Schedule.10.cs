@@ -169,7 +169,7 @@ namespace Janus.Windows.Schedule
 									// Only masters are registered, so that exceptions can find
 									// them in the pass below.
 									if (appointment.recurrenceState == RecurrenceState.Master)
-									{ RecurrenceAppointments.b(appointment);
+									{ RecurrenceAppointments.Add(appointment);
 									}
 								}
 							}
@@ -218,17 +218,17 @@ namespace Janus.Windows.Schedule
 					// master is found wherever its row sits in the list.
 					foreach (ScheduleAppointment app in exceptions)
 					{
-						if (app.a() != null)
+						if (app.Exception != null)
 						{
-							ScheduleAppointment master = RecurrenceAppointments.a(app.a().a());
+							ScheduleAppointment master = RecurrenceAppointments.Contains(app.Exception.Identifier);
 							if (master != null)
 							{
-								app.a().jb = master.RecurrencePattern;
+								app.Exception.recurrencePattern = master.RecurrencePattern;
 
 								// The Contains check keeps the master from holding the same
 								// exception twice.
-								if (!master.RecurrencePattern.Exceptions.Contains(app.a()))
-									master.RecurrencePattern.Exceptions.a(app.a());
+								if (!master.RecurrencePattern.Exceptions.Contains(app.Exception))
+									master.RecurrencePattern.Exceptions.Add(app.Exception);
 
 								app.GetStartTimeOfDay(master);
 								continue;

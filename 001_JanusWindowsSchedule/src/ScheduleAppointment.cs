@@ -350,7 +350,7 @@ namespace Janus.Windows.Schedule
 				// A reminder due at or before the pattern's upper bound date is switched off on
 				// the occurrence, so the reminder for that date is not raised from the occurrence
 				// copy.
-				if (newReminderDateTime <= RecurrencePattern.GetUpperBoundDate())
+				if (newReminderDateTime <= RecurrencePattern.ModifiedDate)
 					newAppointment.Reminder.enabled = false;
 			}
 
@@ -441,10 +441,10 @@ namespace Janus.Windows.Schedule
 			{
 				// A master with an enabled reminder and no upper bound date set gets one reminder
 				// interval before now, for example now minus 15 minutes.
-				if (this.RecurrencePattern.GetUpperBoundDate() == DateTime.MinValue)
+				if (this.RecurrencePattern.ModifiedDate == DateTime.MinValue)
 				{
 					if ((reminder != null) && (reminder.Enabled))
-						this.RecurrencePattern.Set(DateTime.Now.Subtract(reminder.ReminderInterval));
+						this.RecurrencePattern.ModifiedDate = DateTime.Now.Subtract(reminder.ReminderInterval);
 				}
 			}
 
@@ -711,8 +711,8 @@ namespace Janus.Windows.Schedule
                         // Every field the pattern leaves at its default is filled in from this
                         // appointment. For example, a 9:00–10:30 appointment on a Tuesday gives
                         // StartTime 9:00, Duration 1:30 and the Tuesday day of week.
-                        if ((reminder != null) && (recurrencePattern.GetUpperBoundDate() == DateTime.MinValue))
-                            recurrencePattern.Set(DateTime.Today);
+                        if ((reminder != null) && (recurrencePattern.ModifiedDate == DateTime.MinValue))
+                            recurrencePattern.ModifiedDate = DateTime.Today;
 
                         if (recurrencePattern.PatternStartDate == DateTime.MinValue)
                             recurrencePattern.PatternStartDate = this.StartTime.Date;
@@ -936,7 +936,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private void ValuesChanged()
+		internal void ValuesChanged()
 		{
 			if (this.Schedule != null)
 				this.schedule.NotifyAppointmentsChanged();
@@ -1478,7 +1478,7 @@ namespace Janus.Windows.Schedule
             if (restoreReminderException && this.recurrenceState == RecurrenceState.Exception && reminderDisabled)
             {
                 reminderDisabled = false;
-                this.RecurrencePattern.Exceptions.RemoveInternal(this.Exception);
+                this.RecurrencePattern.Exceptions.Remove(this.Exception);
             }
 		}
 
@@ -1766,7 +1766,7 @@ namespace Janus.Windows.Schedule
 				if (this.Schedule != null)
 				{
 					this.exception = recurrenceException;
-					this.RecurrencePattern.Exceptions.AddInternal(this.exception);
+					this.RecurrencePattern.Exceptions.Add(this.exception);
 					cancel = this.Schedule.NotifyExceptionCreated(this, true);
 				}
 
@@ -1783,7 +1783,7 @@ namespace Janus.Windows.Schedule
 				else
 				{
 					this.recurrenceState = RecurrenceState.Occurrence;
-					this.RecurrencePattern.Exceptions.RemoveInternal(this.exception);
+					this.RecurrencePattern.Exceptions.Remove(this.exception);
 					this.exception = null;
 					return false;
 				}
