@@ -160,11 +160,11 @@ Public Class SYSATRAAddressBook
         AddParameter("@ABookUniqueCode_FK", SqlDbType.Int, 4, Contact.UniqueCode)
         ExecuteStoredProcedure()
         For Each entrytype As String In Split(Contact.EntryTypes & "", ",")
-            If Val(entrytype) <> 0 Then
+            If Trim(entrytype) <> "" Then
                 SQL = "usp_AddABookEntryTypeDetail"
                 InitializeCommand()
                 AddParameter("@ABookUniqueCode_FK", SqlDbType.Int, 4, Contact.UniqueCode)
-                AddParameter("@ABookEntryTypeUC_FK", SqlDbType.Int, 4, CInt(Val(entrytype)))
+                AddParameter("@ABookEntryTypeUC_FK", SqlDbType.VarChar, 50, Trim(entrytype))
                 ExecuteStoredProcedure()
             End If
         Next
@@ -401,7 +401,7 @@ Public Class SYSATRAAddressBook
     Public Function DuplicateContactScan() As DataSet
         SQL = "usp_DuplicateContactScan"
         InitializeCommand()
-        Return GetDataSet("usp_DuplicateContactScan")
+        Return GetDataSet("ContactsList")
     End Function
 
     ''' <summary>
@@ -477,7 +477,7 @@ Public Class SYSATRAAddressBook
         InitializeCommand()
         AddParameter("@ABookLocationUC", SqlDbType.Int, 4, ContactLocation.UniqueCode)
         AddParameter("@ABookUniqueCode_FK", SqlDbType.Int, 4, ContactLocation.ABUniqueCode_FK)
-        AddParameter("@ABookLocationTypeUC_FK", SqlDbType.Int, 4, SqlFormatNumberValue(ContactLocation.LocationTypeUC_FK, False, -1))
+        AddParameter("@ABookLocationTypeUC_FK", SqlDbType.VarChar, 50, SqlFormatCharValue(ContactLocation.LocationTypeUC_FK))
         AddParameter("@ABookLocationAddress1", SqlDbType.VarChar, 255, SqlFormatCharValue(ContactLocation.Address1))
         AddParameter("@ABookLocationAddress2", SqlDbType.VarChar, 255, SqlFormatCharValue(ContactLocation.Address2))
         AddParameter("@ABookLocationCity", SqlDbType.VarChar, 100, SqlFormatCharValue(ContactLocation.City))

@@ -42,11 +42,56 @@ Public Class ContactProceduresTests
         End Using
     End Function
 
-    Friend Shared Function NewContact(ByVal fileAs As String, Optional ByVal statusUC As Object = Nothing) As Long
-        Dim uc As Long = (New SYSATRABase(Company, App)).GetNextUniqueCode("tblAddressBook", "ABookUniqueCode")
-        RunSql("INSERT INTO tblAddressBook (ABookUniqueCode, ABookFileAs, ABookEntryTypeUC_FK, ABookStatusUC_FK) VALUES (@p0, @p1, 'TESTBUY', @p2)", uc, fileAs, statusUC)
-        Return uc
+    Friend Shared Function NewContact(ByVal fileAs As String, Optional ByVal statusUC As Integer = 0) As Long
+        Dim contact As New clsAddressBookIndividual
+        contact.FileAs = fileAs
+        contact.EntryTypes = "TESTBUY"
+        contact.StatusUC_FK = statusUC
+        Return (New SYSATRAAddressBook(Company, App)).SaveContactInfo("", contact)
     End Function
+
+    <Fact>
+    Public Sub ContactsAreSavedReadBackChangedWatchedAndDeleted()
+        Dim ab As New SYSATRAAddressBook(Company, App)
+        Dim contact As New clsAddressBookIndividual
+        contact.FirstName = "Dana"
+        contact.LastName = "Wells"
+        contact.FileAs = "Wells, Dana"
+        contact.EntryTypes = "TESTBUY"
+        contact.MainLocation = New clsAddressBookLocation
+        contact.MainLocation.LocationTypeUC_FK = "Business"
+        contact.MainLocation.City = "Dayton"
+        Dim uc As Integer = ab.SaveContactInfo("agent1", contact)
+
+        Dim back As clsAddressBook = ab.GetContactInfo(uc)
+        Assert.IsType(Of clsAddressBookIndividual)(back)
+        Assert.Equal("Dana", CType(back, clsAddressBookIndividual).FirstName)
+        Assert.Equal("Dayton", back.MainLocation.City)
+        Assert.Equal("Business", back.MainLocation.LocationTypeUC_FK)
+        Assert.Equal("agent1", back.OwnerID)
+
+        back.FileAs = "Wells-Moore, Dana"
+        back.MainLocation.City = "Akron"
+        ab.UpdateContactInfo("agent1", back)
+        Assert.Equal("Wells-Moore, Dana", ab.GetABookFileAsName(uc))
+        Assert.Equal("Akron", ab.GetContactInfo(uc).MainLocation.City)
+
+        ab.AddToMyContacts(uc, "agent2")
+        Assert.Equal("agent2", ab.GetABookWatchers(uc))
+        Assert.False(CBool(ab.GetUserContactRelationship(uc, "agent2").Rows(0)("UserIsOwner")))
+        ab.RemoveAllWatchers(uc, "agent1")
+        Assert.Equal("", ab.GetABookWatchers(uc))
+
+        Dim activity As New clsAddressBookActivity
+        activity.ABActivityABookUC_FK = uc
+        activity.ABActivityNotes = "Left a message"
+        activity.ABActivityDateTimeEntered = "2/3/2026"
+        ab.SaveActivity(activity)
+        Assert.Equal("Left a message", ab.GetActivityList(uc).Rows(0)("Comments"))
+
+        ab.DeleteContact(uc, "agent1")
+        Assert.DoesNotContain(ab.GetContacts("TESTBUY", "", Nothing, "").Tables(0).Select(), Function(r) CLng(r("ABookUniqueCode")) = uc)
+    End Sub
 
     <Fact>
     Public Sub ProfilesAreSavedReadBackChangedAndDeleted()

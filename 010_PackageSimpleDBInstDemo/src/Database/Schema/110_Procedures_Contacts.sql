@@ -1358,3 +1358,592 @@ SELECT TOP 1 ABookEntryTypeUC AS EntryType FROM tblABookEntryType
 WHERE ABookClassTypeUC_FK = @ClassTypeUC AND ABookClassDefault = 1
 ORDER BY ABookEntryTypeUC
 GO
+
+-- Address book entries (SYSATRAAddressBook): contacts, companies and entities, their locations, entry types, owners
+-- and watchers (tblABookRelatedUsers), activities -------------------------------------------------------------
+
+CREATE PROCEDURE usp_SaveContactInfo
+	@ABookUniqueCode int,
+	@ABookEntityTypeUC_FK int,
+	@ABookFileAs varchar(255),
+	@ABookCompanyName varchar(255),
+	@ABookStatusUC_FK int,
+	@ABookNotes varchar(8000),
+	@ABookMainPhoneField varchar(50),
+	@ABookImportBatchUC_FK int,
+	@ABookIsPrivate bit,
+	@ABookLastVerified datetime,
+	@ABookWhoEntered varchar(100),
+	@ABookEnterDTStamp datetime,
+	@ABookWhoEdit varchar(100),
+	@ABookEditDTStamp datetime,
+	@Email1 varchar(255),
+	@Email2 varchar(255),
+	@Email3 varchar(255),
+	@URL varchar(255),
+	@PhoneBusiness1 varchar(50),
+	@PhoneBusinessFax varchar(50),
+	@ABookSalutation varchar(50),
+	@ABookFirstName varchar(100),
+	@ABookMiddleName varchar(100),
+	@ABookLastName varchar(100),
+	@ABookSuffix varchar(50),
+	@ABookCorpTitle varchar(100),
+	@ABookPhoneLayout varchar(4000),
+	@PhoneAssistant varchar(50),
+	@PhoneBusiness2 varchar(50),
+	@PhoneCallback varchar(50),
+	@PhoneCar varchar(50),
+	@PhoneCompany varchar(50),
+	@PhoneHome varchar(50),
+	@PhoneHome2 varchar(50),
+	@PhoneHomeFax varchar(50),
+	@PhoneISDN varchar(50),
+	@PhoneMobile varchar(50),
+	@PhoneOther varchar(50),
+	@PhoneOtherFax varchar(50),
+	@PhonePager varchar(50),
+	@PhonePrimary varchar(50),
+	@PhoneRadio varchar(50),
+	@PhoneTelex varchar(50),
+	@PhoneTTYTDD varchar(50),
+	@ABookCompanyEntityCode varchar(50),
+	@ABookCompanyEntityDescription varchar(255),
+	@ABookCompanyEntityTollFreeNumber varchar(50),
+	@ABookMainContactUC_FK int,
+	@ABookAddressToContactUC_FK int,
+	@ABookOwningEntityTypeUC_FK int
+AS
+SET NOCOUNT ON
+IF NOT EXISTS (SELECT * FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode)
+	INSERT INTO tblAddressBook (ABookUniqueCode, ABookDeleted) VALUES (@ABookUniqueCode, 0)
+EXEC usp_UpdateContactInfo @ABookUniqueCode, @ABookEntityTypeUC_FK, @ABookFileAs, @ABookCompanyName, @ABookStatusUC_FK, @ABookNotes,
+	@ABookMainPhoneField, @ABookImportBatchUC_FK, @ABookIsPrivate, @ABookLastVerified, @ABookWhoEntered, @ABookEnterDTStamp,
+	@ABookWhoEdit, @ABookEditDTStamp, @Email1, @Email2, @Email3, @URL, @PhoneBusiness1, @PhoneBusinessFax, @ABookSalutation,
+	@ABookFirstName, @ABookMiddleName, @ABookLastName, @ABookSuffix, @ABookCorpTitle, @ABookPhoneLayout, @PhoneAssistant,
+	@PhoneBusiness2, @PhoneCallback, @PhoneCar, @PhoneCompany, @PhoneHome, @PhoneHome2, @PhoneHomeFax, @PhoneISDN, @PhoneMobile,
+	@PhoneOther, @PhoneOtherFax, @PhonePager, @PhonePrimary, @PhoneRadio, @PhoneTelex, @PhoneTTYTDD, @ABookCompanyEntityCode,
+	@ABookCompanyEntityDescription, @ABookCompanyEntityTollFreeNumber, @ABookMainContactUC_FK, @ABookAddressToContactUC_FK,
+	@ABookOwningEntityTypeUC_FK
+GO
+
+CREATE PROCEDURE usp_UpdateContactInfo
+	@ABookUniqueCode int,
+	@ABookEntityTypeUC_FK int,
+	@ABookFileAs varchar(255),
+	@ABookCompanyName varchar(255),
+	@ABookStatusUC_FK int,
+	@ABookNotes varchar(8000),
+	@ABookMainPhoneField varchar(50),
+	@ABookImportBatchUC_FK int,
+	@ABookIsPrivate bit,
+	@ABookLastVerified datetime,
+	@ABookWhoEntered varchar(100),
+	@ABookEnterDTStamp datetime,
+	@ABookWhoEdit varchar(100),
+	@ABookEditDTStamp datetime,
+	@Email1 varchar(255),
+	@Email2 varchar(255),
+	@Email3 varchar(255),
+	@URL varchar(255),
+	@PhoneBusiness1 varchar(50),
+	@PhoneBusinessFax varchar(50),
+	@ABookSalutation varchar(50),
+	@ABookFirstName varchar(100),
+	@ABookMiddleName varchar(100),
+	@ABookLastName varchar(100),
+	@ABookSuffix varchar(50),
+	@ABookCorpTitle varchar(100),
+	@ABookPhoneLayout varchar(4000),
+	@PhoneAssistant varchar(50),
+	@PhoneBusiness2 varchar(50),
+	@PhoneCallback varchar(50),
+	@PhoneCar varchar(50),
+	@PhoneCompany varchar(50),
+	@PhoneHome varchar(50),
+	@PhoneHome2 varchar(50),
+	@PhoneHomeFax varchar(50),
+	@PhoneISDN varchar(50),
+	@PhoneMobile varchar(50),
+	@PhoneOther varchar(50),
+	@PhoneOtherFax varchar(50),
+	@PhonePager varchar(50),
+	@PhonePrimary varchar(50),
+	@PhoneRadio varchar(50),
+	@PhoneTelex varchar(50),
+	@PhoneTTYTDD varchar(50),
+	@ABookCompanyEntityCode varchar(50),
+	@ABookCompanyEntityDescription varchar(255),
+	@ABookCompanyEntityTollFreeNumber varchar(50),
+	@ABookMainContactUC_FK int,
+	@ABookAddressToContactUC_FK int,
+	@ABookOwningEntityTypeUC_FK int
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET
+	ABookEntityTypeUC_FK = @ABookEntityTypeUC_FK,
+	ABookFileAs = @ABookFileAs,
+	ABookCompanyName = @ABookCompanyName,
+	ABookStatusUC_FK = @ABookStatusUC_FK,
+	ABookNotes = @ABookNotes,
+	ABookMainPhoneField = @ABookMainPhoneField,
+	ABookImportBatchUC_FK = @ABookImportBatchUC_FK,
+	ABookIsPrivate = @ABookIsPrivate,
+	ABookLastVerified = @ABookLastVerified,
+	ABookWhoEntered = @ABookWhoEntered,
+	ABookEnterDTStamp = @ABookEnterDTStamp,
+	ABookWhoEdit = @ABookWhoEdit,
+	ABookEditDTStamp = @ABookEditDTStamp,
+	Email1 = @Email1,
+	Email2 = @Email2,
+	Email3 = @Email3,
+	URL = @URL,
+	PhoneBusiness1 = @PhoneBusiness1,
+	PhoneBusinessFax = @PhoneBusinessFax,
+	ABookSalutation = @ABookSalutation,
+	ABookFirstName = @ABookFirstName,
+	ABookMiddleName = @ABookMiddleName,
+	ABookLastName = @ABookLastName,
+	ABookSuffix = @ABookSuffix,
+	ABookCorpTitle = @ABookCorpTitle,
+	ABookPhoneLayout = @ABookPhoneLayout,
+	PhoneAssistant = @PhoneAssistant,
+	PhoneBusiness2 = @PhoneBusiness2,
+	PhoneCallback = @PhoneCallback,
+	PhoneCar = @PhoneCar,
+	PhoneCompany = @PhoneCompany,
+	PhoneHome = @PhoneHome,
+	PhoneHome2 = @PhoneHome2,
+	PhoneHomeFax = @PhoneHomeFax,
+	PhoneISDN = @PhoneISDN,
+	PhoneMobile = @PhoneMobile,
+	PhoneOther = @PhoneOther,
+	PhoneOtherFax = @PhoneOtherFax,
+	PhonePager = @PhonePager,
+	PhonePrimary = @PhonePrimary,
+	PhoneRadio = @PhoneRadio,
+	PhoneTelex = @PhoneTelex,
+	PhoneTTYTDD = @PhoneTTYTDD,
+	ABookCompanyEntityCode = @ABookCompanyEntityCode,
+	ABookCompanyEntityDescription = @ABookCompanyEntityDescription,
+	ABookCompanyEntityTollFreeNumber = @ABookCompanyEntityTollFreeNumber,
+	ABookMainContactUC_FK = @ABookMainContactUC_FK,
+	ABookAddressToContactUC_FK = @ABookAddressToContactUC_FK,
+	ABookOwningEntityTypeUC_FK = @ABookOwningEntityTypeUC_FK
+WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_GetContactInfo
+	@ABookUniqueCode int
+AS
+SELECT AB.*, S.StatusCode, S.StatusDescription, S.StatusType
+FROM tblAddressBook AB
+LEFT JOIN tblStatus S ON S.StatusUC = AB.ABookStatusUC_FK
+WHERE AB.ABookUniqueCode = @ABookUniqueCode
+GO
+
+-- Deleting a contact marks it deleted (the lists leave it out) and ends its owners' and watchers' ties.
+CREATE PROCEDURE usp_DeleteContact
+	@ABookUniqueCode int,
+	@UserID varchar(100)
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET ABookDeleted = 1, ABookWhoEdit = @UserID, ABookEditDTStamp = GETDATE() WHERE ABookUniqueCode = @ABookUniqueCode
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_GetABookFileAsName
+	@ABookUniqueCode int
+AS
+SELECT ABookFileAs FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_GetABookNotes
+	@ABookUniqueCode int
+AS
+SELECT ABookNotes FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+-- The phone the contact's ABookMainPhoneField names (the first business phone when it names none).
+CREATE PROCEDURE usp_GetABookMainPhoneNumber
+	@ABookUniqueCode int
+AS
+SELECT CASE ABookMainPhoneField
+		WHEN 'PhoneAssistant' THEN PhoneAssistant WHEN 'PhoneBusiness1' THEN PhoneBusiness1
+		WHEN 'PhoneBusiness2' THEN PhoneBusiness2 WHEN 'PhoneBusinessFax' THEN PhoneBusinessFax WHEN 'PhoneCallback' THEN PhoneCallback
+		WHEN 'PhoneCar' THEN PhoneCar WHEN 'PhoneCompany' THEN PhoneCompany WHEN 'PhoneHome' THEN PhoneHome
+		WHEN 'PhoneHome2' THEN PhoneHome2 WHEN 'PhoneHomeFax' THEN PhoneHomeFax WHEN 'PhoneISDN' THEN PhoneISDN
+		WHEN 'PhoneMobile' THEN PhoneMobile WHEN 'PhoneOther' THEN PhoneOther WHEN 'PhoneOtherFax' THEN PhoneOtherFax
+		WHEN 'PhonePager' THEN PhonePager WHEN 'PhonePrimary' THEN PhonePrimary WHEN 'PhoneRadio' THEN PhoneRadio
+		WHEN 'PhoneTelex' THEN PhoneTelex WHEN 'PhoneTTYTDD' THEN PhoneTTYTDD
+		ELSE PhoneBusiness1 END AS MainPhone
+FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_GetContactRelatedContacts
+	@ABookUniqueCode int
+AS
+SELECT ABookRelatedContacts FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_SaveContactRelatedContacts
+	@ABookUniqueCode int,
+	@ABookRelatedContacts varchar(4000)
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET ABookRelatedContacts = @ABookRelatedContacts WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+-- A row for each property the contact is the main contact of.
+CREATE PROCEDURE usp_IsContactMainContact
+	@ABookUniqueCode int
+AS
+SELECT PropertyUC FROM tblProperty WHERE PropertyMainContactABookUC_FK = @ABookUniqueCode AND ISNULL(PropertyDeleted, 0) = 0
+GO
+
+-- A row when the contact is a user's own entry.
+CREATE PROCEDURE usp_IsContactUser
+	@ABookUniqueCode int
+AS
+SELECT UserID FROM tblUserSecurity WHERE ABookUniqueCode_FK = @ABookUniqueCode AND ISNULL(Deleted, 0) = 0
+GO
+
+-- A company's or entity's details with its main contact's name, main phone, e-mail and fax.
+CREATE PROCEDURE usp_GetABookCompanyEntityInfo
+	@ABookUniqueCode int
+AS
+SELECT AB.ABookUniqueCode, AB.ABookEntityTypeUC_FK, AB.ABookCompanyEntityCode, AB.ABookCompanyEntityDescription,
+	AB.ABookCompanyEntityTollFreeNumber, AB.ABookMainContactUC_FK, AB.ABookAddressToContactUC_FK, AB.ABookOwningEntityTypeUC_FK,
+	MC.ABookFileAs AS MainContactFileAsName,
+	CASE MC.ABookMainPhoneField
+		WHEN 'PhoneAssistant' THEN MC.PhoneAssistant WHEN 'PhoneBusiness2' THEN MC.PhoneBusiness2 WHEN 'PhoneCallback' THEN MC.PhoneCallback
+		WHEN 'PhoneCar' THEN MC.PhoneCar WHEN 'PhoneCompany' THEN MC.PhoneCompany WHEN 'PhoneHome' THEN MC.PhoneHome
+		WHEN 'PhoneHome2' THEN MC.PhoneHome2 WHEN 'PhoneISDN' THEN MC.PhoneISDN WHEN 'PhoneMobile' THEN MC.PhoneMobile
+		WHEN 'PhoneOther' THEN MC.PhoneOther WHEN 'PhonePager' THEN MC.PhonePager WHEN 'PhonePrimary' THEN MC.PhonePrimary
+		WHEN 'PhoneRadio' THEN MC.PhoneRadio WHEN 'PhoneTelex' THEN MC.PhoneTelex WHEN 'PhoneTTYTDD' THEN MC.PhoneTTYTDD
+		ELSE MC.PhoneBusiness1 END AS MainContactMainPhone,
+	MC.Email1 AS MainContactMainEmail,
+	MC.PhoneBusinessFax AS MainContactMainFax
+FROM tblAddressBook AB
+LEFT JOIN tblAddressBook MC ON MC.ABookUniqueCode = AB.ABookMainContactUC_FK
+WHERE AB.ABookUniqueCode = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_UpdateABookLastVerified
+	@ABookUniqueCode int,
+	@ABookLastVerified datetime
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET ABookLastVerified = @ABookLastVerified WHERE ABookUniqueCode = @ABookUniqueCode
+GO
+
+-- Merging a duplicate into the main contact: whatever points at the duplicate points at the main contact, and the
+-- duplicate is marked deleted.
+CREATE PROCEDURE usp_ReplaceContactInformation
+	@MainABookUniqueCode int,
+	@ABookUniqueCode int
+AS
+SET NOCOUNT ON
+IF @MainABookUniqueCode = @ABookUniqueCode RETURN
+UPDATE tblPropertyRelatedContacts SET ABookUC_FK = @MainABookUniqueCode WHERE ABookUC_FK = @ABookUniqueCode
+UPDATE tblProperty SET PropertyMainContactABookUC_FK = @MainABookUniqueCode WHERE PropertyMainContactABookUC_FK = @ABookUniqueCode
+UPDATE tblProperty SET PropertyOwningEntityABookUC_FK = @MainABookUniqueCode WHERE PropertyOwningEntityABookUC_FK = @ABookUniqueCode
+UPDATE tblDealRelatedContacts SET DealRelatedContactsABookUC_FK = @MainABookUniqueCode WHERE DealRelatedContactsABookUC_FK = @ABookUniqueCode
+UPDATE tblAppointmentRelatedContacts SET ABookUC_FK = @MainABookUniqueCode WHERE ABookUC_FK = @ABookUniqueCode
+UPDATE tblToDoItemRelatedContacts SET ABookUC_FK = @MainABookUniqueCode WHERE ABookUC_FK = @ABookUniqueCode
+UPDATE tblEntityMembers SET MemberABookUC_FK = @MainABookUniqueCode WHERE MemberABookUC_FK = @ABookUniqueCode
+UPDATE tblCompanyContacts SET ContactABookUC_FK = @MainABookUniqueCode WHERE ContactABookUC_FK = @ABookUniqueCode
+UPDATE tblAddressBook SET ABookMainContactUC_FK = @MainABookUniqueCode WHERE ABookMainContactUC_FK = @ABookUniqueCode
+UPDATE tblABookActivity SET ABActivityABookUC_FK = @MainABookUniqueCode WHERE ABActivityABookUC_FK = @ABookUniqueCode
+UPDATE tblABookActionPlan SET ABookActionPlanABookUC_FK = @MainABookUniqueCode WHERE ABookActionPlanABookUC_FK = @ABookUniqueCode
+UPDATE tblABookProfile SET ABookUC_FK = @MainABookUniqueCode WHERE ABookUC_FK = @ABookUniqueCode
+UPDATE tblLeads SET LeadABookUC_FK = @MainABookUniqueCode WHERE LeadABookUC_FK = @ABookUniqueCode
+UPDATE tblAddressBook SET ABookDeleted = 1 WHERE ABookUniqueCode = @ABookUniqueCode
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUniqueCode
+GO
+
+-- The contacts that share their file-as name, their first and last name or their e-mail with another contact, with
+-- what they share (Duplicate); Main is for the user to tick, Owner is the contact's owning user.
+CREATE PROCEDURE usp_DuplicateContactScan
+AS
+SELECT AB.ABookUniqueCode AS Hidden_ABookUniqueCode,
+	CASE WHEN EXISTS (SELECT * FROM tblAddressBook D WHERE ISNULL(D.ABookDeleted, 0) = 0 AND D.ABookUniqueCode <> AB.ABookUniqueCode
+			AND D.ABookFileAs = AB.ABookFileAs) THEN AB.ABookFileAs
+		WHEN EXISTS (SELECT * FROM tblAddressBook D WHERE ISNULL(D.ABookDeleted, 0) = 0 AND D.ABookUniqueCode <> AB.ABookUniqueCode
+			AND D.ABookFirstName = AB.ABookFirstName AND D.ABookLastName = AB.ABookLastName) THEN AB.ABookFirstName + ' ' + AB.ABookLastName
+		ELSE AB.Email1 END AS [Duplicate],
+	CAST(0 AS bit) AS [Main],
+	ET.ABookEntityTypeName AS [Type],
+	AB.ABookFirstName AS [First Name],
+	AB.ABookLastName AS [Last Name],
+	AB.ABookCompanyName AS [Company Name],
+	AB.ABookEnterDTStamp AS [Date Entered],
+	(SELECT TOP 1 RU.UserID_FK FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND RU.UserIsOwner = 1) AS [Owner],
+	(SELECT TOP 1 US.ABookUniqueCode_FK FROM tblABookRelatedUsers RU INNER JOIN tblUserSecurity US ON US.UserID = RU.UserID_FK
+		WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND RU.UserIsOwner = 1) AS Hidden_UserUC
+FROM tblAddressBook AB
+LEFT JOIN tblABookEntityType ET ON ET.ABookEntityTypeUC = AB.ABookEntityTypeUC_FK
+WHERE ISNULL(AB.ABookDeleted, 0) = 0
+	AND EXISTS (SELECT * FROM tblAddressBook D WHERE ISNULL(D.ABookDeleted, 0) = 0 AND D.ABookUniqueCode <> AB.ABookUniqueCode
+		AND ((ISNULL(AB.ABookFileAs, '') <> '' AND D.ABookFileAs = AB.ABookFileAs)
+			OR (ISNULL(AB.ABookFirstName, '') <> '' AND ISNULL(AB.ABookLastName, '') <> '' AND D.ABookFirstName = AB.ABookFirstName AND D.ABookLastName = AB.ABookLastName)
+			OR (ISNULL(AB.Email1, '') <> '' AND D.Email1 = AB.Email1)))
+ORDER BY [Duplicate], AB.ABookEnterDTStamp
+GO
+
+CREATE PROCEDURE usp_GetContactLocations
+	@ABookUniqueCode int
+AS
+SELECT L.*, LT.ABookLocationTypeDescription
+FROM tblABookLocation L
+LEFT JOIN tblABookLocationType LT ON LT.ABookLocationTypeUC = L.ABookLocationTypeUC_FK
+WHERE L.ABookUniqueCode_FK = @ABookUniqueCode
+ORDER BY L.ABookLocationDefault DESC, L.ABookLocationUC
+GO
+
+CREATE PROCEDURE usp_AddContactLocation
+	@ABookLocationUC int,
+	@ABookUniqueCode_FK int,
+	@ABookLocationTypeUC_FK varchar(50),
+	@ABookLocationAddress1 varchar(255),
+	@ABookLocationAddress2 varchar(255),
+	@ABookLocationCity varchar(100),
+	@ABookLocationState varchar(50),
+	@ABookLocationZipCode varchar(20),
+	@ABookLocationDefault bit,
+	@ABookLocationWho varchar(100),
+	@ABookLocationDTStamp datetime
+AS
+SET NOCOUNT ON
+IF @ABookLocationDefault = 1
+	UPDATE tblABookLocation SET ABookLocationDefault = 0 WHERE ABookUniqueCode_FK = @ABookUniqueCode_FK
+INSERT INTO tblABookLocation (ABookLocationUC, ABookUniqueCode_FK, ABookLocationTypeUC_FK, ABookLocationAddress1, ABookLocationAddress2,
+	ABookLocationCity, ABookLocationState, ABookLocationZipCode, ABookLocationDefault, ABookLocationWho, ABookLocationDTStamp,
+	ABookLocationWhoEntered, ABookLocationEnterDTStamp)
+VALUES (@ABookLocationUC, @ABookUniqueCode_FK, @ABookLocationTypeUC_FK, @ABookLocationAddress1, @ABookLocationAddress2,
+	@ABookLocationCity, @ABookLocationState, @ABookLocationZipCode, @ABookLocationDefault, @ABookLocationWho, @ABookLocationDTStamp,
+	@ABookLocationWho, @ABookLocationDTStamp)
+GO
+
+CREATE PROCEDURE usp_UpdateContactLocation
+	@ABookLocationUC int,
+	@ABookUniqueCode_FK int,
+	@ABookLocationTypeUC_FK varchar(50),
+	@ABookLocationAddress1 varchar(255),
+	@ABookLocationAddress2 varchar(255),
+	@ABookLocationCity varchar(100),
+	@ABookLocationState varchar(50),
+	@ABookLocationZipCode varchar(20),
+	@ABookLocationDefault bit,
+	@ABookLocationWho varchar(100),
+	@ABookLocationDTStamp datetime
+AS
+SET NOCOUNT ON
+IF @ABookLocationDefault = 1
+	UPDATE tblABookLocation SET ABookLocationDefault = 0 WHERE ABookUniqueCode_FK = @ABookUniqueCode_FK AND ABookLocationUC <> @ABookLocationUC
+UPDATE tblABookLocation SET
+	ABookUniqueCode_FK = @ABookUniqueCode_FK,
+	ABookLocationTypeUC_FK = @ABookLocationTypeUC_FK,
+	ABookLocationAddress1 = @ABookLocationAddress1,
+	ABookLocationAddress2 = @ABookLocationAddress2,
+	ABookLocationCity = @ABookLocationCity,
+	ABookLocationState = @ABookLocationState,
+	ABookLocationZipCode = @ABookLocationZipCode,
+	ABookLocationDefault = @ABookLocationDefault,
+	ABookLocationWho = @ABookLocationWho,
+	ABookLocationDTStamp = @ABookLocationDTStamp,
+	ABookLocationWhoEdit = @ABookLocationWho,
+	ABookLocationEditDTStamp = @ABookLocationDTStamp
+WHERE ABookLocationUC = @ABookLocationUC
+GO
+
+CREATE PROCEDURE usp_GetABookEntryTypes
+AS
+SELECT * FROM tblABookEntryType ORDER BY ABookEntryTypeDescription
+GO
+
+CREATE PROCEDURE usp_GetABookEntryTypesOnContact
+	@ABookUniqueCode int
+AS
+SELECT ET.* FROM tblABookEntryTypeDetail D
+INNER JOIN tblABookEntryType ET ON ET.ABookEntryTypeUC = D.ABookEntryTypeUC_FK
+WHERE D.ABookUniqueCode_FK = @ABookUniqueCode
+ORDER BY ET.ABookEntryTypeDescription
+GO
+
+CREATE PROCEDURE usp_DeleteABookEntryTypeDetail
+	@ABookUniqueCode_FK int
+AS
+SET NOCOUNT ON
+DELETE FROM tblABookEntryTypeDetail WHERE ABookUniqueCode_FK = @ABookUniqueCode_FK
+GO
+
+CREATE PROCEDURE usp_AddABookEntryTypeDetail
+	@ABookUniqueCode_FK int,
+	@ABookEntryTypeUC_FK varchar(50)
+AS
+SET NOCOUNT ON
+INSERT INTO tblABookEntryTypeDetail (ABookUniqueCode_FK, ABookEntryTypeUC_FK) VALUES (@ABookUniqueCode_FK, @ABookEntryTypeUC_FK)
+GO
+
+-- Every location type (the contact's code is taken and does not filter).
+CREATE PROCEDURE usp_GetABookLocationTypes
+	@ABookUniqueCode int = NULL
+AS
+SELECT * FROM tblABookLocationType ORDER BY ABookLocationTypeDescription
+GO
+
+-- A user becomes an owner or a watcher of the contact; an owner stays an owner.
+CREATE PROCEDURE usp_AddToMyContacts
+	@ABookUC_FK int,
+	@UserID_FK varchar(100),
+	@UserIsOwner bit = 0
+AS
+SET NOCOUNT ON
+IF EXISTS (SELECT * FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUC_FK AND UserID_FK = @UserID_FK)
+	UPDATE tblABookRelatedUsers SET Deleted = 0, UserIsOwner = CASE WHEN UserIsOwner = 1 OR @UserIsOwner = 1 THEN 1 ELSE 0 END
+	WHERE ABookUC_FK = @ABookUC_FK AND UserID_FK = @UserID_FK
+ELSE
+	INSERT INTO tblABookRelatedUsers (ABookUC_FK, UserID_FK, UserIsOwner, Deleted) VALUES (@ABookUC_FK, @UserID_FK, ISNULL(@UserIsOwner, 0), 0)
+GO
+
+CREATE PROCEDURE usp_RemoveFromMyContacts
+	@ABookUC_FK int,
+	@UserID_FK varchar(100)
+AS
+SET NOCOUNT ON
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUC_FK AND UserID_FK = @UserID_FK
+GO
+
+CREATE PROCEDURE usp_RemoveFromMyContactsForAllUsers
+	@ABookUC_FK int,
+	@UserID_FK varchar(100) = NULL
+AS
+SET NOCOUNT ON
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUC_FK
+GO
+
+CREATE PROCEDURE usp_RemoveAllWatchers
+	@ABookUC_FK int,
+	@UserID_FK varchar(100) = NULL
+AS
+SET NOCOUNT ON
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUC_FK AND ISNULL(UserIsOwner, 0) = 0
+GO
+
+CREATE PROCEDURE usp_DeleteFromABookRelatedUsers
+	@ABookUC_FK int,
+	@UserID_FK varchar(100)
+AS
+SET NOCOUNT ON
+DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUC_FK AND UserID_FK = @UserID_FK
+GO
+
+CREATE PROCEDURE usp_MakeContactPrivate
+	@ABookUC_FK int,
+	@UserID_FK varchar(100) = NULL
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET ABookIsPrivate = 1 WHERE ABookUniqueCode = @ABookUC_FK
+GO
+
+CREATE PROCEDURE usp_MakeContactPublic
+	@ABookUC_FK int,
+	@UserID_FK varchar(100) = NULL
+AS
+SET NOCOUNT ON
+UPDATE tblAddressBook SET ABookIsPrivate = 0 WHERE ABookUniqueCode = @ABookUC_FK
+GO
+
+-- The user's (comma list of user IDs) tie to the contact, an owner's row first.
+CREATE PROCEDURE usp_GetUserContactRelationship
+	@ABookUC_FK int,
+	@UserIDs varchar(4000) = ''
+AS
+SELECT ABookUC_FK, UserID_FK, UserIsOwner FROM tblABookRelatedUsers
+WHERE ABookUC_FK = @ABookUC_FK AND ISNULL(Deleted, 0) = 0 AND CHARINDEX(',' + UserID_FK + ',', ',' + ISNULL(@UserIDs, '') + ',') > 0
+ORDER BY UserIsOwner DESC
+GO
+
+-- A row when one of the users may open the contact: it is not private, or they own or watch it.
+CREATE PROCEDURE usp_CanUserViewContact
+	@ABookUC_FK int,
+	@UserIDs varchar(4000) = ''
+AS
+SELECT AB.ABookUniqueCode FROM tblAddressBook AB
+WHERE AB.ABookUniqueCode = @ABookUC_FK
+	AND (ISNULL(AB.ABookIsPrivate, 0) = 0
+		OR EXISTS (SELECT * FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND ISNULL(RU.Deleted, 0) = 0
+			AND CHARINDEX(',' + RU.UserID_FK + ',', ',' + ISNULL(@UserIDs, '') + ',') > 0))
+GO
+
+CREATE PROCEDURE usp_GetContactOwnerAndWatchers
+	@ABookUC_FK int,
+	@UserIDs varchar(4000) = NULL
+AS
+SELECT UserID_FK, UserIsOwner FROM tblABookRelatedUsers
+WHERE ABookUC_FK = @ABookUC_FK AND ISNULL(Deleted, 0) = 0
+ORDER BY UserIsOwner DESC, UserID_FK
+GO
+
+CREATE PROCEDURE usp_AddABookActivity
+	@ABActivityUC int,
+	@ABActivityTypeUC_FK int,
+	@ABActivityABookUC_FK int,
+	@ABActivityNotes varchar(8000),
+	@ABActivityDateTimeEntered datetime,
+	@ABActivityWhoEnteredUserLogin_FK varchar(100)
+AS
+SET NOCOUNT ON
+INSERT INTO tblABookActivity (ABActivityUC, ABActivityTypeUC_FK, ABActivityABookUC_FK, ABActivityNotes, ABActivityDateTimeEntered, ABActivityWhoEnteredUserLogin_FK)
+VALUES (@ABActivityUC, @ABActivityTypeUC_FK, @ABActivityABookUC_FK, @ABActivityNotes, @ABActivityDateTimeEntered, @ABActivityWhoEnteredUserLogin_FK)
+GO
+
+CREATE PROCEDURE usp_UpdateABookActivity
+	@ABActivityUC int,
+	@ABActivityTypeUC_FK int,
+	@ABActivityABookUC_FK int,
+	@ABActivityNotes varchar(8000),
+	@ABActivityDateTimeEntered datetime,
+	@ABActivityWhoEnteredUserLogin_FK varchar(100)
+AS
+SET NOCOUNT ON
+UPDATE tblABookActivity SET
+	ABActivityTypeUC_FK = @ABActivityTypeUC_FK,
+	ABActivityABookUC_FK = @ABActivityABookUC_FK,
+	ABActivityNotes = @ABActivityNotes,
+	ABActivityDateTimeEntered = @ABActivityDateTimeEntered,
+	ABActivityWhoEnteredUserLogin_FK = @ABActivityWhoEnteredUserLogin_FK
+WHERE ABActivityUC = @ABActivityUC
+GO
+
+CREATE PROCEDURE usp_GetABookActivity
+	@ABActivityUC int
+AS
+SELECT A.ABActivityUC, A.ABActivityTypeUC_FK, A.ABActivityABookUC_FK, A.ABActivityNotes, A.ABActivityDateTimeEntered,
+	A.ABActivityWhoEnteredUserLogin_FK, T.ActivityTypeDescription AS ABActivityType
+FROM tblABookActivity A
+LEFT JOIN tblActivityTypes T ON T.ActivityTypeUC = A.ABActivityTypeUC_FK
+WHERE A.ABActivityUC = @ABActivityUC
+GO
+
+-- The contact's activities, the latest first, with the grid's User and Comments columns.
+CREATE PROCEDURE usp_GetABookActivityList
+	@ABookUniqueCode int
+AS
+SELECT A.ABActivityUC AS Hidden_ABActivityUC,
+	T.ActivityTypeDescription AS ABActivityType,
+	A.ABActivityDateTimeEntered,
+	A.ABActivityWhoEnteredUserLogin_FK AS [User],
+	A.ABActivityNotes AS [Comments],
+	A.ABActivityNotes
+FROM tblABookActivity A
+LEFT JOIN tblActivityTypes T ON T.ActivityTypeUC = A.ABActivityTypeUC_FK
+WHERE A.ABActivityABookUC_FK = @ABookUniqueCode
+ORDER BY A.ABActivityDateTimeEntered DESC, A.ABActivityUC DESC
+GO
+
+CREATE PROCEDURE usp_GetZipCodes
+AS
+SELECT * FROM tblZipList ORDER BY ZipListZip, ZipListCity
+GO
