@@ -120,6 +120,23 @@ namespace SqlServerStub.Tests
         }
 
         [Fact]
+        public void FailedRequestLeavesNoFmtOnlyNorTransaction()
+        {
+            string db = NewDatabase();
+            using (var c = Open(db))
+            using (var other = Open(db))
+            {
+                Exec(c, "CREATE TABLE tblQ (Q int NOT NULL PRIMARY KEY)");
+                Exec(c, "INSERT INTO tblQ VALUES (1)");
+                Assert.Throws<SqlException>(() => new SqlDataAdapter("SELECT Nope FROM tblQ", c).FillSchema(new DataSet(), SchemaType.Source));
+                Assert.Equal(1, (int)new SqlCommand("SELECT COUNT(*) FROM tblQ", c).ExecuteScalar());
+                Assert.Throws<SqlException>(() => Exec(c, "BEGIN TRAN INSERT INTO tblQ VALUES (2) INSERT INTO tblQ VALUES (1) COMMIT"));
+                Assert.Equal(1, Exec(other, "INSERT INTO tblQ VALUES (3)"));
+                Assert.Equal(2, (int)new SqlCommand("SELECT COUNT(*) FROM tblQ", c).ExecuteScalar());
+            }
+        }
+
+        [Fact]
         public void BadStatementGivesServerMessage()
         {
             using (var c = Open("master"))
