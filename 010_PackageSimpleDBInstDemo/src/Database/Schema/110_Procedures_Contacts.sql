@@ -1316,7 +1316,7 @@ SELECT AB.ABookUniqueCode, AB.ABookSalutation, AB.ABookFirstName, AB.ABookMiddle
 	AB.PhoneTelex, AB.PhoneTTYTDD, AB.ABookMainPhoneField, AB.ABookDeleted, AB.ABookStatusUC_FK, AB.ABookNotes,
 	AB.ABookImportBatchUC_FK, AB.ABookEntityTypeUC_FK, AB.ABookCompanyEntityCode, AB.ABookCompanyEntityDescription,
 	AB.ABookCompanyEntityTollFreeNumber, AB.ABookMainContactUC_FK, AB.ABookAddressToContactUC_FK, AB.ABookOwningEntityTypeUC_FK,
-	L.ABookLocationUC, L.ABookUniqueCode_FK, L.ABookLocationTypeUC_FK, L.ABookLocationAddress1, L.ABookLocationAddress2,
+	CAST(L.ABookLocationUC AS bigint) AS ABookLocationUC, L.ABookUniqueCode_FK, L.ABookLocationTypeUC_FK, L.ABookLocationAddress1, L.ABookLocationAddress2,
 	L.ABookLocationCity, L.ABookLocationState, L.ABookLocationZipCode, L.ABookLocationWhoEntered, L.ABookLocationEnterDTStamp,
 	L.ABookLocationWhoEdit, L.ABookLocationEditDTStamp, L.ABookLocationDefault, LT.ABookLocationTypeUC,
 	LT.ABookLocationTypeDescription, ET.ABookEntryTypeDescription, S.StatusCode, S.StatusDescription, S.StatusType,
