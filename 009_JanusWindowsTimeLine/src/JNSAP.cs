@@ -65,7 +65,7 @@ namespace Janus.Windows.TimeLine
 			ComputeDroppedControlSize();
 
 			// Parent
-			parenthWnd_ = JNSAI.a(Handle, IntPtr.Zero);
+			parenthWnd_ = NativeMethods.SetParent(Handle, IntPtr.Zero);
 
 			// Layout
 			Point pt = new Point(rect.X - 1, rect.Top);
@@ -118,7 +118,7 @@ namespace Janus.Windows.TimeLine
 			this.sc = false;
 
 			Hide();
-			JNSAI.a(Handle, parenthWnd_);
+			NativeMethods.SetParent(Handle, parenthWnd_);
 			Utilities.SetCapture(this, false);
 			parenthWnd_ = IntPtr.Zero;			
 		}

@@ -47,7 +47,7 @@ namespace Janus.Windows.TimeLine
 			a(month.AddMonths(-3));
 
 			// Parent
-			parenthWnd_ = JNSAI.a(Handle, IntPtr.Zero);
+			parenthWnd_ = NativeMethods.SetParent(Handle, IntPtr.Zero);
 
 			Location = pt;
 			Visible = true;
@@ -62,7 +62,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// The saved parent is restored before capture is released, and the result is passed to
 			// tk only when tk is set.
-			JNSAI.a(Handle, parenthWnd_);
+			NativeMethods.SetParent(Handle, parenthWnd_);
 			tj.Enabled = false;
 			Utilities.SetCapture(this, false);
 			tq = false;

@@ -34,41 +34,41 @@ namespace Janus.Windows.TimeLine
 
 			// Each theme handle opened here is closed again before the next class is opened, so
 			// only one handle is held at a time.
-			IntPtr ic = JNSAI.a(IntPtr.Zero, "TAB");
+			IntPtr ic = NativeMethods.OpenThemeData(IntPtr.Zero, "TAB");
 
-			int lColor = JNSAI.a(ic, 15);
+			int lColor = NativeMethods.GetThemeSysColor(ic, 15);
 			this.lightColor = ColorTranslator.FromOle(lColor);
 
 			// The value read here is not used, because the same variable is overwritten by the
 			// reads that follow.
-			lColor = JNSAI.a(ic, 18);
+			lColor = NativeMethods.GetThemeSysColor(ic, 18);
 			this.brush = color;
 
 			// lColor is passed by ref, so if a read leaves it unchanged the previous value carries
 			// over into the next colour.
-			JNSAI.a(ic, 1, 1, 3822, ref lColor);
+			NativeMethods.GetThemeColor(ic, 1, 1, 3822, ref lColor);
 			this.darkColor = ColorTranslator.FromOle(lColor);
 
-			JNSAI.a(ic, 1, 1, 3823, ref lColor);
+			NativeMethods.GetThemeColor(ic, 1, 1, 3823, ref lColor);
 			this.middleColor = ColorTranslator.FromOle(lColor);
 
 			this.brightColor = SystemColors.ControlLightLight;
 			this.borderColor = SystemColors.ControlDark;
 
-			int systemThemeColor = JNSAI.a(ic, 13);
+			int systemThemeColor = NativeMethods.GetThemeSysColor(ic, 13);
 			Color themeColor = ColorTranslator.FromOle(systemThemeColor);
 
-			JNSAI.a(ref ic);
+			NativeMethods.CloseThemeData(ref ic);
 
-			ic = JNSAI.a(IntPtr.Zero, "MENU");
-			JNSAI.a(ic, 1, 1, 3810, ref lColor);
+			ic = NativeMethods.OpenThemeData(IntPtr.Zero, "MENU");
+			NativeMethods.GetThemeColor(ic, 1, 1, 3810, ref lColor);
 			this.fillColor0 = ColorTranslator.FromOle(lColor);
-			JNSAI.a(ref ic);
+			NativeMethods.CloseThemeData(ref ic);
 
-			ic = JNSAI.a(IntPtr.Zero, "TOOLBAR");
-			JNSAI.a(ic, 1, 1, 3801, ref lColor);
+			ic = NativeMethods.OpenThemeData(IntPtr.Zero, "TOOLBAR");
+			NativeMethods.GetThemeColor(ic, 1, 1, 3801, ref lColor);
 			this.fillColor1 = ColorTranslator.FromOle(lColor);
-			JNSAI.a(ref ic);
+			NativeMethods.CloseThemeData(ref ic);
 
 			// The scheme is detected by an exact match on one theme colour. Any other value leaves
 			// the tabColor fields at their default (empty) value and isSilverTheme false.

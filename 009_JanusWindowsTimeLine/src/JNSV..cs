@@ -28,10 +28,10 @@ namespace Janus.Windows.TimeLine
 					// pick its tab palette. Any other scheme counts as not Office 2003.
 					if (IsVistaXP())
 					{
-						IntPtr c = JNSAI.a(IntPtr.Zero, "MENU");
-						int SystemThemeColor = JNSAI.a(c, 13);
+						IntPtr c = NativeMethods.OpenThemeData(IntPtr.Zero, "MENU");
+						int SystemThemeColor = NativeMethods.GetThemeSysColor(c, 13);
 						Color themeColor = ColorTranslator.FromOle(SystemThemeColor);
-						JNSAI.a(ref c);
+						NativeMethods.CloseThemeData(ref c);
 						c = IntPtr.Zero;
 
 						if (themeColor.R == 49 && themeColor.G == 106 && themeColor.B == 197)
@@ -113,14 +113,14 @@ namespace Janus.Windows.TimeLine
 		}
 		static bool IsVistaXP()
 		{
-			int themeFlags = JNSAI.aqk();
+			int themeFlags = NativeMethods.GetThemeAppProperties();
 			// Both bit 0 of the returned flags and the second check must hold.
 			bool flagSet = (themeFlags & 0x1) != 0;
-			return flagSet && JNSAI.aqj();
+			return flagSet && NativeMethods.IsAppThemed();
 		}
 		public static bool DrawThemedHeader(Graphics g, Rectangle r, bool isPressed)
 		{
-			IntPtr hTheme = JNSAI.a(IntPtr.Zero, "HEADER");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "HEADER");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
@@ -129,11 +129,11 @@ namespace Janus.Windows.TimeLine
 			// drawing on it fails while the HDC is held.
 			IntPtr dc = g.GetHdc();
 
-			JNSAI.ap lRECT = JNSAI.ap.a(r);
+			NativeMethods.COMRECT lRECT = NativeMethods.COMRECT.FromRectangle(r);
 			
 			int state = isPressed ? 2 : 1;
 
-			JNSAI.a(hTheme, dc, 2, state, lRECT, lRECT);
+			NativeMethods.DrawThemeBackground(hTheme, dc, 2, state, lRECT, lRECT);
 			
 			SecurityPermission lSP = new SecurityPermission(
 				SecurityPermissionFlag.UnmanagedCode);
@@ -146,24 +146,24 @@ namespace Janus.Windows.TimeLine
 			{
 				SecurityPermission.RevertAssert();
 			}
-			JNSAI.a(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 
 			return true;	
 		}
 		public static bool DrawThemedToolbar(Graphics g, Rectangle r, bool isPressed, bool isOver)
 		{
-			IntPtr hTheme = JNSAI.a(IntPtr.Zero, "MENU");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "MENU");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr dc = g.GetHdc();
 
-			JNSAI.ap lRECT = JNSAI.ap.a(r);
+			NativeMethods.COMRECT lRECT = NativeMethods.COMRECT.FromRectangle(r);
 			
 			int state = isPressed ? 2 : 1;
 
-			JNSAI.a(hTheme, dc, 2, state, lRECT, lRECT);
+			NativeMethods.DrawThemeBackground(hTheme, dc, 2, state, lRECT, lRECT);
 			
 			SecurityPermission lSP = new SecurityPermission(
 				SecurityPermissionFlag.UnmanagedCode);
@@ -176,7 +176,7 @@ namespace Janus.Windows.TimeLine
 			{
 				SecurityPermission.RevertAssert();
 			}
-			JNSAI.a(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 
 			return true;	
 		}
@@ -336,13 +336,13 @@ namespace Janus.Windows.TimeLine
 		
 		public static bool DrawThemedTextBox(Graphics g, Rectangle r, Font f, string text, bool isOver, bool isPressed)
 		{
-			IntPtr hTheme = JNSAI.a(IntPtr.Zero, "EDIT");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "EDIT");
 			
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr dc = g.GetHdc();
-			JNSAI.ap lRECT =  JNSAI.ap.a(r);
+			NativeMethods.COMRECT lRECT =  NativeMethods.COMRECT.FromRectangle(r);
 
 			int state = 1;
 
@@ -352,7 +352,7 @@ namespace Janus.Windows.TimeLine
 				state = 2;
 
 
-			JNSAI.a(hTheme, dc, 1, state, lRECT, lRECT);
+			NativeMethods.DrawThemeBackground(hTheme, dc, 1, state, lRECT, lRECT);
 
 			// The font's HFONT is selected into the DC only for the text call, and the old font is
 			// then restored before the HFONT is deleted. Deleting it while still selected would
@@ -360,12 +360,12 @@ namespace Janus.Windows.TimeLine
 			if (text != null && text.Length > 0)
 			{
 				IntPtr hfont = f.ToHfont();
-				IntPtr hOldFont = JNSAI.b(dc, hfont);
+				IntPtr hOldFont = NativeMethods.SelectObject(dc, hfont);
 
 				int drawTextFlags = 0x00000001|0x00000004|0x00000020;
-				JNSAI.a(hTheme, dc, 1, state, text, text.Length, drawTextFlags, 0, lRECT );
-				JNSAI.b(dc, hOldFont);
-				JNSAI.e(hfont);
+				NativeMethods.DrawThemeText(hTheme, dc, 1, state, text, text.Length, drawTextFlags, 0, lRECT );
+				NativeMethods.SelectObject(dc, hOldFont);
+				NativeMethods.DeleteObject(hfont);
 			}
 			
 			SecurityPermission permission = new SecurityPermission(
@@ -379,7 +379,7 @@ namespace Janus.Windows.TimeLine
 			{
 				SecurityPermission.RevertAssert();
 			}
-			JNSAI.a(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 
 			return true;
 		}
@@ -391,15 +391,15 @@ namespace Janus.Windows.TimeLine
 		public static bool DrawThemedButton(Graphics g, Rectangle r, int part, int state)
 		{
 			
-			IntPtr hTheme = JNSAI.a(IntPtr.Zero, "MENU");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "MENU");
 			
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr dc = g.GetHdc();
-			JNSAI.ap lRECT = JNSAI.ap.a(r);
+			NativeMethods.COMRECT lRECT = NativeMethods.COMRECT.FromRectangle(r);
 			
-			JNSAI.a(hTheme, dc, part, state, lRECT, lRECT);
+			NativeMethods.DrawThemeBackground(hTheme, dc, part, state, lRECT, lRECT);
 			
 			SecurityPermission permission = new SecurityPermission(
 				SecurityPermissionFlag.UnmanagedCode);
@@ -412,7 +412,7 @@ namespace Janus.Windows.TimeLine
 			{
 				SecurityPermission.RevertAssert();
 			}
-			JNSAI.a(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 
 
 			return true;

@@ -16,12 +16,12 @@ namespace Janus.Windows.TimeLine
 
 		public ThemedIconRenderer()
 		{
-			hTheme = JNSAI.a(IntPtr.Zero, "MENU");
+			hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "MENU");
 		}
 		public void ReleaseResources()
 		{
 			if (hTheme != IntPtr.Zero)
-				JNSAI.a(ref hTheme); 
+				NativeMethods.CloseThemeData(ref hTheme); 
 		}
 		
 		/// <summary>
@@ -48,12 +48,12 @@ namespace Janus.Windows.TimeLine
 			if (isSpecial)
 			{
 				imageColor = 0	;
-				imageColor = JNSAI.a(hTheme, 0);
+				imageColor = NativeMethods.GetThemeSysColor(hTheme, 0);
 				return ColorTranslator.FromOle(imageColor);
 			}
 
 			int systemImageColor = 0;
-			JNSAI.a(hTheme, 2, 1, 3821, ref systemImageColor);
+			NativeMethods.GetThemeColor(hTheme, 2, 1, 3821, ref systemImageColor);
 			
 			Color imageColorOriginal = ColorTranslator.FromOle(systemImageColor);
 			
@@ -74,8 +74,8 @@ namespace Janus.Windows.TimeLine
 		{
 
 			IntPtr dc = g.GetHdc();
-			JNSAI.ap lRECT = JNSAI.ap.a(r);
-			JNSAI.a(hTheme, dc, x, y, lRECT, lRECT);
+			NativeMethods.COMRECT lRECT = NativeMethods.COMRECT.FromRectangle(r);
+			NativeMethods.DrawThemeBackground(hTheme, dc, x, y, lRECT, lRECT);
 			
 			SecurityPermission sp = new SecurityPermission(
 				SecurityPermissionFlag.UnmanagedCode);

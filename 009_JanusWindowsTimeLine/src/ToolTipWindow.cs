@@ -196,7 +196,7 @@ namespace Janus.Windows.TimeLine
             this.Size = this.BackSize;
             if (this.Size.Width == 0)
             {
-                IntPtr windowHandle = JNSAI.b(IntPtr.Zero);
+                IntPtr windowHandle = NativeMethods.GetDC(IntPtr.Zero);
 
                 Graphics gfx = Utilities.GraphicsFromHdc(windowHandle);
 
@@ -204,15 +204,15 @@ namespace Janus.Windows.TimeLine
                 this.Size.Height++;
                 this.Size.Width++;
                 gfx.Dispose();
-                JNSAI.aqh(IntPtr.Zero, windowHandle);
+                NativeMethods.ReleaseDC(IntPtr.Zero, windowHandle);
             }
             else if (this.Size.Height == 0)
             {
-                IntPtr windowHandle = JNSAI.b(IntPtr.Zero);
+                IntPtr windowHandle = NativeMethods.GetDC(IntPtr.Zero);
                 Graphics gfx = Utilities.GraphicsFromHdc(windowHandle);
                 this.Size.Height = (int)gfx.MeasureString(this.Text, this.TooltipFont, this.Size.Width).Height + 1;
                 gfx.Dispose();
-                JNSAI.aqh(IntPtr.Zero, windowHandle);
+                NativeMethods.ReleaseDC(IntPtr.Zero, windowHandle);
             }
             this.Size.Width += 6;
             this.Size.Height += 8;
@@ -338,7 +338,7 @@ namespace Janus.Windows.TimeLine
             }
             CreateHandle(cp);
 
-            JNSAI.a(this.Handle, (short)4);
+            NativeMethods.ShowWindow(this.Handle, (short)4);
 
             // Fade-in starts only for a layered window on the slow path; Display(Point) turns it
             // off and starts fully opaque.
@@ -393,7 +393,7 @@ namespace Janus.Windows.TimeLine
         {
             createOpaqueWindow();
             //Shows the standard arrow cursor
-            JNSAI.d(JNSAI.a(IntPtr.Zero, 32512u));
+            NativeMethods.SetCursor(NativeMethods.LoadCursor(IntPtr.Zero, 32512u));
             this.justActivated = true;
         }
 
@@ -427,7 +427,7 @@ namespace Janus.Windows.TimeLine
                     return;
                 
                 this.visiblePos = pt;
-                JNSAI.a(this.Handle, IntPtr.Zero, pt.X, pt.Y, 0, 0, SWP_NOSIZE | SWP_NOACTIVATE | SWP_NOOWNERZORDER);
+                NativeMethods.SetWindowPos(this.Handle, IntPtr.Zero, pt.X, pt.Y, 0, 0, SWP_NOSIZE | SWP_NOACTIVATE | SWP_NOOWNERZORDER);
                 if (this.IsLayered)//if layers are present, we set the opacity
                     this.createAlphaMask(this.visiblePos);
                 this.slowTransition = true;
@@ -464,7 +464,7 @@ namespace Janus.Windows.TimeLine
             // handle again.
             if (this.justActivated)
             {
-                JNSAI.a(this.Handle, (short)0);
+                NativeMethods.ShowWindow(this.Handle, (short)0);
                 this.DestroyHandle();
             }
 
@@ -510,7 +510,7 @@ namespace Janus.Windows.TimeLine
 
             if (this.justActivated)
             {
-                JNSAI.a(this.Handle, (short)0);
+                NativeMethods.ShowWindow(this.Handle, (short)0);
                 this.DestroyHandle();
 
                 Application.RemoveMessageFilter(this);
@@ -616,7 +616,7 @@ namespace Janus.Windows.TimeLine
                     OnPaintMessage(m);
                     return;
                 case 0x0020: // SETCURSOR
-                    JNSAI.d(JNSAI.a(IntPtr.Zero, 32512u));
+                    NativeMethods.SetCursor(NativeMethods.LoadCursor(IntPtr.Zero, 32512u));
                     return;
                 default:
                     break;
@@ -645,52 +645,52 @@ namespace Janus.Windows.TimeLine
 
             this.drawBackground(gfx, rectangle);
 
-            IntPtr windowHandle = JNSAI.b(IntPtr.Zero);
-            IntPtr memHandle = JNSAI.c(windowHandle);
+            IntPtr windowHandle = NativeMethods.GetDC(IntPtr.Zero);
+            IntPtr memHandle = NativeMethods.CreateCompatibleDC(windowHandle);
             IntPtr bitmapHandle = image.GetHbitmap(Color.FromArgb(0));
-            IntPtr bitmapHandleOld = JNSAI.b(memHandle, bitmapHandle);
+            IntPtr bitmapHandleOld = NativeMethods.SelectObject(memHandle, bitmapHandle);
 
-            JNSAI.g windowPosition;
+            NativeMethods.POINTSTRUCT windowPosition;
             windowPosition.a = pt.X;
             windowPosition.b = pt.Y;
 
-            JNSAI.g graphicsPosition;
+            NativeMethods.POINTSTRUCT graphicsPosition;
             graphicsPosition.a = 0;
             graphicsPosition.b = 0;
 
-            JNSAI.f windowSize;
+            NativeMethods.SIZE windowSize;
             windowSize.a = this.Size.Width;
             windowSize.b = this.Size.Height;
 
-            JNSAI.an blendData;
-            blendData = new JNSAI.an();
+            NativeMethods.BLENDFUNCTION blendData;
+            blendData = new NativeMethods.BLENDFUNCTION();
             blendData.a = 0;
             blendData.c = this.transitionAlpha;
             blendData.b = 0;
             blendData.d = 1;
 
-            JNSAI.a(this.Handle, windowHandle, ref windowPosition, ref windowSize, memHandle, ref graphicsPosition, 0, ref blendData, 2);
+            NativeMethods.UpdateLayeredWindow(this.Handle, windowHandle, ref windowPosition, ref windowSize, memHandle, ref graphicsPosition, 0, ref blendData, 2);
 
             // GDI objects are released in reverse order of selection, with the old bitmap selected
             // back before the new one is deleted.
-            JNSAI.b(memHandle, bitmapHandleOld);
-            JNSAI.aqh(IntPtr.Zero, windowHandle);
-            JNSAI.e(bitmapHandle);
-            JNSAI.a(memHandle);
+            NativeMethods.SelectObject(memHandle, bitmapHandleOld);
+            NativeMethods.ReleaseDC(IntPtr.Zero, windowHandle);
+            NativeMethods.DeleteObject(bitmapHandle);
+            NativeMethods.DeleteDC(memHandle);
             gfx.Dispose();
             image.Dispose();
         }
         protected void OnPaintMessage(Message m)
         {
-            JNSAI.am ps;
+            NativeMethods.PAINTSTRUCT ps;
 
-            ps = new JNSAI.am();
-            IntPtr hdc = JNSAI.a(m.HWnd, ref ps);
+            ps = new NativeMethods.PAINTSTRUCT();
+            IntPtr hdc = NativeMethods.BeginPaint(m.HWnd, ref ps);
 
-            JNSAI.ao rc;
-            rc = new JNSAI.ao();
+            NativeMethods.RECT rc;
+            rc = new NativeMethods.RECT();
 
-            JNSAI.a(m.HWnd, ref rc);
+            NativeMethods.GetWindowRect(m.HWnd, ref rc);
 
             Rectangle rectangle = new Rectangle(0, 0, rc.c - rc.a, rc.d - rc.b);
             Graphics gfx = Utilities.GraphicsFromHdc(hdc);
@@ -705,7 +705,7 @@ namespace Janus.Windows.TimeLine
             image.Dispose();
             gfx.Dispose();
 
-            JNSAI.aqi(m.HWnd, ref ps);
+            NativeMethods.EndPaint(m.HWnd, ref ps);
         }
 
         private void InitializeComponents()
