@@ -76,8 +76,12 @@ namespace SqlServerStub
             Database = Path.GetFileNameWithoutExtension(path);
             NonQuery("PRAGMA busy_timeout=10000; CREATE TABLE IF NOT EXISTS __procs (name TEXT PRIMARY KEY COLLATE NOCASE, text TEXT); " +
                 "CREATE TABLE IF NOT EXISTS __views (name TEXT PRIMARY KEY COLLATE NOCASE, types TEXT); " +
-                "CREATE TEMP VIEW sysobjects AS SELECT name, rowid AS id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS xtype, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type, 1 AS uid " +
-                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT IN ('__procs', '__views') UNION ALL SELECT name, 1000000 + rowid, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, 1 FROM main.__procs; " +
+                "CREATE TEMP VIEW sysobjects AS SELECT name, rowid AS id, rowid AS object_id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS xtype, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type, 1 AS uid " +
+                "FROM main.sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT IN ('__procs', '__views') " +
+                "UNION ALL SELECT name, 1000000 + rowid, 1000000 + rowid, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, CASE WHEN text LIKE 'CREATE FUNCTION%' THEN 'FN' ELSE 'P' END, 1 FROM main.__procs " +
+                "UNION ALL SELECT name, 2000000 + rowid, 2000000 + rowid, 'U', 'U', 1 FROM temp.sqlite_master WHERE type = 'table' AND name LIKE '#%'; " +
+                "CREATE TEMP VIEW systables AS SELECT * FROM sysobjects WHERE xtype = 'U'; CREATE TEMP VIEW sysviews AS SELECT * FROM sysobjects WHERE xtype = 'V'; " +
+                "CREATE TEMP VIEW sysprocedures AS SELECT * FROM sysobjects WHERE xtype = 'P'; " +
                 "CREATE TEMP TABLE sysdatabases (name TEXT COLLATE NOCASE, dbid INTEGER, filename TEXT)", null);
         }
 

@@ -698,7 +698,7 @@ namespace SqlServerStub
             if (Cur.K == K.Var) { string v = Cur.S.ToLowerInvariant(); p++; return v; }
             string n = ObjectName();
             int dot = n.IndexOf('.');
-            if (dot > 0 && (Db2Sys(n.Substring(dot + 1)) != n.Substring(dot + 1) || n.Substring(0, dot).Equals(db.Database, StringComparison.OrdinalIgnoreCase))) n = n.Substring(dot + 1);
+            if (dot > 0 && (Db2Sys(n.Substring(dot + 1)) != n.Substring(dot + 1) || n.Substring(0, dot).Equals(db.Database, StringComparison.OrdinalIgnoreCase) || n.StartsWith("tempdb.", StringComparison.OrdinalIgnoreCase))) n = n.Substring(dot + 1);
             else if (dot > 0) db.Attach(n.Substring(0, dot));
             temp = n.StartsWith("#");
             return n;
@@ -719,6 +719,9 @@ namespace SqlServerStub
             {
                 case "objects": return "sysobjects";
                 case "databases": return "sysdatabases";
+                case "tables": return "systables";
+                case "views": return "sysviews";
+                case "procedures": return "sysprocedures";
                 default: return n;
             }
         }
