@@ -83,7 +83,12 @@ namespace Janus.Windows.Schedule
 		}
 
 		private Pen borderPen = null;
-		public Rectangle Bounds = Rectangle.Empty;		
+		public Rectangle Bounds = Rectangle.Empty;
+		// Set by the Schedule as it lays the item out.
+		public int Width;
+		public Color LeftMarginColor = Color.Empty;
+		public bool MouseDownHoverActive;
+		public bool Visible = true;		
 		internal int appointmentHeight = 0;
 		private ScheduleAppointmentOwner owner = null;
 		private int rowsPerHour = 0;		
@@ -352,6 +357,10 @@ namespace Janus.Windows.Schedule
 			get
 			{
 				return this.state;
+			}
+			set
+			{
+				this.state = value;
 			}
 		}
 
@@ -685,7 +694,7 @@ namespace Janus.Windows.Schedule
 			}
 			fStyle1 = fStyle2;
 			// The appointment's own style is applied last, so it overrides every format condition.
-			if (!this.appointment.FormatStyle.b())
+			if (!this.appointment.FormatStyle.IsEmpty)
 			{
 				fStyle1 = fStyle1.Intersect(this.appointment.FormatStyle);
 			}
@@ -1539,13 +1548,22 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				this.b(graph);
+				this.DrawDayAppointment(graph);
 			}
 			// Cached brushes last for one paint only, so colour changes take effect on the next
 			// Draw.
 			this.DisposeBrushes();
 		}
 		
+		// The day view's timed appointment: the box as the other views draw it, with the time bar
+		// on its left edge showing the part of the day it takes.
+		private void DrawDayAppointment(Graphics graph)
+		{
+			this.DrawAppointment(graph);
+			if (!this.Bounds.IsEmpty && this.borderPen != null)
+				this.DrawTimeBar(graph, this.Bounds, this.LeftMarginColor.IsEmpty ? this.backColor : this.LeftMarginColor, true, this.borderPen);
+		}
+
 		public void OnMouseLeave(EventArgs e)
 		{
 			this.schedule.a((Cursor)null);
@@ -1978,6 +1996,13 @@ namespace Janus.Windows.Schedule
 					aPanel.Bounds = this.GetTextBounds(graph);
 				}
 			}
+		}
+
+		// Opens the in-place text editor on this appointment at once, as the edit timer does.
+		internal void BeginTextEdit()
+		{
+			if (this.schedule != null && this.appointment != null)
+				this.schedule.a(this, this.appointment.text);
 		}
 
 		//---------------------------------------------------EVENTS

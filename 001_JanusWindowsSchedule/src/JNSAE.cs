@@ -487,20 +487,20 @@ namespace Janus.Windows.Schedule
             // An element that reaches below the strip is hidden, its location is emptied and the
             // hidden-appointments flag is set. Elements that start left of the time-navigator edge
             // are not painted.
-            foreach (JNSS element in this.schedule.UsersControls)
+            foreach (AppointmentRenderer element in this.schedule.UsersControls)
             {
-                if (element.Location.Bottom > base.ClientRectangle.Bottom)
+                if (element.Bounds.Bottom > base.ClientRectangle.Bottom)
                 {
                     element.Visible = false;
                     this.hasHiddenAppointments = true;
-                    element.Location = Rectangle.Empty;
+                    element.Bounds = Rectangle.Empty;
                 }
                 else
                 {
-                    Rectangle rectangle = Rectangle.Intersect(e.ClipRectangle, element.Location);
-                    if (!rectangle.IsEmpty && element.Location.Left > timeNavigatorRight)
+                    Rectangle rectangle = Rectangle.Intersect(e.ClipRectangle, element.Bounds);
+                    if (!rectangle.IsEmpty && element.Bounds.Left > timeNavigatorRight)
                     {
-                        element.PaintElement(e.Graphics);
+                        element.Draw(e.Graphics);
                     }
                 }
             }

@@ -420,7 +420,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// Draws an individual apppointment button in DayView, also creates cache.
 		/// </summary>
-		private ScheduleItem DrawDayViewAppointment(int x, int y, DayElementArea ar, ScheduleAppointment app, Font otherFont, bool measureMode)
+		private AppointmentRenderer DrawDayViewAppointment(int x, int y, DayElementArea ar, ScheduleAppointment app, Font otherFont, bool measureMode)
 		{
 			bool create = false;
 
@@ -431,7 +431,7 @@ namespace Janus.Windows.Schedule
 
 			y = GetAppointmentTop(x + 5, y);
 			
-			ScheduleItem appDrawingArea = null;
+			AppointmentRenderer appDrawingArea = null;
 
 			DateTime temp = ar.a();
 
@@ -474,63 +474,63 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object.
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, rowHeight, (int)this.Interval, false, view, ar.a(), this);
+				appDrawingArea = new AppointmentRenderer(app, rowHeight, (int)this.Interval, false, view, ar.a(), this);
 				
-				appDrawingArea.custom_font = otherFont;
-				appDrawingArea.LeftMargin = y;
+				appDrawingArea.TextFont = otherFont;
+				appDrawingArea.layoutOffset = y;
 
 				dayItems.Add(appDrawingArea);
 
 				// Set appointment state.
 
 				if (app.Selected)
-					appDrawingArea.a(AppointmentState.Focus);
+					appDrawingArea.State = AppointmentState.Focus;
 				else
-					appDrawingArea.a(AppointmentState.Normal);
+					appDrawingArea.State = AppointmentState.Normal;
 
 				appDrawingArea.MouseDownHoverActive = autoNavigate;
 				// Mark appointment as all-day event if needed.
 				if((int)app.Duration.TotalDays >= 1)
-					appDrawingArea.IsAllDayAppointment = true;
+					appDrawingArea.AllDay = true;
 				else
-					appDrawingArea.IsAllDayAppointment = false;
+					appDrawingArea.AllDay = false;
 			}
 			else
 			{
-				appDrawingArea = (ScheduleItem)dayItems[this.getDayAppArrayPos()];
+				appDrawingArea = (AppointmentRenderer)dayItems[this.getDayAppArrayPos()];
 
 				// Set appointment state.
 				if (app.Selected)
-					appDrawingArea.a(AppointmentState.Focus);
+					appDrawingArea.State = AppointmentState.Focus;
 				else
-					appDrawingArea.a(AppointmentState.Normal);
+					appDrawingArea.State = AppointmentState.Normal;
 
-				appDrawingArea.custom_font = otherFont;
-				appDrawingArea.a(app);
-				appDrawingArea.jz = Rectangle.Empty;
+				appDrawingArea.TextFont = otherFont;
+				appDrawingArea.Appointment = app;
+				appDrawingArea.Bounds = Rectangle.Empty;
 
-				appDrawingArea.a(60 /(int) interval);
-				appDrawingArea.kg = temp;
+				appDrawingArea.RowsPerHour = 60 / (int)interval;
+				appDrawingArea.date = temp;
 	
 				appDrawingArea.Width = ar.rz.Width;
-				appDrawingArea.kf = rowHeight;
-				appDrawingArea.LeftMargin = y;
-				appDrawingArea.c(true); 
-				appDrawingArea.f(true);
-				appDrawingArea.a(ScheduleView.MonthView);
-				appDrawingArea.e(false);
-				appDrawingArea.d(false);
+				appDrawingArea.rowHeight = rowHeight;
+				appDrawingArea.layoutOffset = y;
+				appDrawingArea.HasLeftBound = true; 
+				appDrawingArea.HasRightBound = true;
+				appDrawingArea.View = ScheduleView.MonthView;
+				appDrawingArea.IsSelected = false;
+				appDrawingArea.Captured = false;
 				appDrawingArea.MouseDownHoverActive = autoNavigate;
 				appDrawingArea.LeftMarginColor = Color.Empty;
-				appDrawingArea.kz = Color.Empty;
+				appDrawingArea.foreColor = Color.Empty;
 
 				// Mark appointment as all-day event if needed.
 				if((int)app.Duration.TotalDays >= 1)
-					appDrawingArea.IsAllDayAppointment = true;
+					appDrawingArea.AllDay = true;
 				else
-					appDrawingArea.IsAllDayAppointment = false;
+					appDrawingArea.AllDay = false;
 				
-				appDrawingArea.n = true;
+				appDrawingArea.InHeader = true;
 			}
 
 			setDayAppArrayPos(getDayAppArrayPos() + 1);
@@ -549,58 +549,58 @@ namespace Janus.Windows.Schedule
 			{
 				if (create) 
 				{
-                    ScheduleItem appDrawingArea = new ScheduleItem(app, rowHeight, (int)interval, false, view, dateOV, this);
-                    appDrawingArea.custom_font = DayFont;
-                    appDrawingArea.n = false;
+                    AppointmentRenderer appDrawingArea = new AppointmentRenderer(app, rowHeight, (int)interval, false, view, dateOV, this);
+                    appDrawingArea.TextFont = DayFont;
+                    appDrawingArea.InHeader = false;
                     // Offsets are in minutes, computed as slot times yy. For example, locStart 4
                     // and yy 15 give 01:00.
-                    appDrawingArea.a(new TimeSpan(0, locStart * minuteInterval, 0));
-                    appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0));
+                    appDrawingArea.DayStart = new TimeSpan(0, locStart * minuteInterval, 0);
+                    appDrawingArea.DayEnd = new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0);
 
                     if (IsGroupByMode())
-                        appDrawingArea.a(ar.a());
+                        appDrawingArea.Owner = ar.a();
                     else
-                        appDrawingArea.a((ScheduleAppointmentOwner)null);
+                        appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 
 					if (app.Selected)
-						appDrawingArea.a(AppointmentState.Focus);
+						appDrawingArea.State = AppointmentState.Focus;
 					else
-						appDrawingArea.a(AppointmentState.Normal);
+						appDrawingArea.State = AppointmentState.Normal;
 
 					dayItems.Add(appDrawingArea);
 				} 
 				else 
 				{
-					ScheduleItem appDrawingArea = (ScheduleItem)dayItems[getDayAppArrayPos()];
+					AppointmentRenderer appDrawingArea = (AppointmentRenderer)dayItems[getDayAppArrayPos()];
 					
-					appDrawingArea.custom_font = DayFont;
-					appDrawingArea.a(view);
-					appDrawingArea.a(app);
-					appDrawingArea.jz = Rectangle.Empty;
+					appDrawingArea.TextFont = DayFont;
+					appDrawingArea.View = view;
+					appDrawingArea.Appointment = app;
+					appDrawingArea.Bounds = Rectangle.Empty;
 
-					appDrawingArea.a(60 / (int)interval);
-					appDrawingArea.kg = dateOV;
+					appDrawingArea.RowsPerHour = 60 / (int)interval;
+					appDrawingArea.date = dateOV;
 					appDrawingArea.Width = ar.rz.Width;
-					appDrawingArea.kf = rowHeight;
-					appDrawingArea.c(true); 
-					appDrawingArea.f(true);
-					appDrawingArea.a(new TimeSpan(0, locStart * minuteInterval, 0));
-					appDrawingArea.b(new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0));
+					appDrawingArea.rowHeight = rowHeight;
+					appDrawingArea.HasLeftBound = true; 
+					appDrawingArea.HasRightBound = true;
+					appDrawingArea.DayStart = new TimeSpan(0, locStart * minuteInterval, 0);
+					appDrawingArea.DayEnd = new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0);
 					appDrawingArea.LeftMarginColor = Color.Empty;
-                    appDrawingArea.kz = Color.Empty;
+                    appDrawingArea.foreColor = Color.Empty;
 
                     if (IsGroupByMode())
-                        appDrawingArea.a(ar.a());
+                        appDrawingArea.Owner = ar.a();
                     else
-                        appDrawingArea.a((ScheduleAppointmentOwner)null);
+                        appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 
 					if (app.Selected)
-						appDrawingArea.a(AppointmentState.Focus);
+						appDrawingArea.State = AppointmentState.Focus;
 					else
-						appDrawingArea.a(AppointmentState.Normal);
+						appDrawingArea.State = AppointmentState.Normal;
 
 
-					appDrawingArea.n = false;
+					appDrawingArea.InHeader = false;
 				}
 			}
 
@@ -677,9 +677,9 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// Draws appointment button.
 		/// </summary>
-		internal ScheduleItem DrawMonthViewAppointment(ScheduleAppointment app)
+		internal AppointmentRenderer DrawMonthViewAppointment(ScheduleAppointment app)
 		{		
-			ScheduleItem appDrawingArea = null;
+			AppointmentRenderer appDrawingArea = null;
 			
 			bool create = false;
 			// The month view keeps its own cache aep and counter aet, separate from the day view
@@ -692,18 +692,18 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object
 			if (create)
 			{
-				appDrawingArea = new ScheduleItem(app, this.rowHeight, (int)interval,
+				appDrawingArea = new AppointmentRenderer(app, this.rowHeight, (int)interval,
 												   true, ScheduleView.MonthView, app.StartTime, this);
-				appDrawingArea.custom_font = DayFont;
+				appDrawingArea.TextFont = DayFont;
 
 				if (app.Selected)
-					appDrawingArea.a(AppointmentState.Focus);
+					appDrawingArea.State = AppointmentState.Focus;
 				else
-					appDrawingArea.a(AppointmentState.Normal);
+					appDrawingArea.State = AppointmentState.Normal;
 
-				appDrawingArea.n = false;
-				appDrawingArea.jz = Rectangle.Empty;
-				appDrawingArea.IsAllDayAppointment = true;
+				appDrawingArea.InHeader = false;
+				appDrawingArea.Bounds = Rectangle.Empty;
+				appDrawingArea.AllDay = true;
 				appDrawingArea.MouseDownHoverActive = true;
 
 				monthItems.Add(appDrawingArea);
@@ -711,27 +711,27 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				appDrawingArea = (ScheduleItem)monthItems[monthItemIndex];
-				appDrawingArea.a(AppointmentState.Normal);
-				appDrawingArea.custom_font = DayFont;
+				appDrawingArea = (AppointmentRenderer)monthItems[monthItemIndex];
+				appDrawingArea.State = AppointmentState.Normal;
+				appDrawingArea.TextFont = DayFont;
 
 				if (app.Selected)
-					appDrawingArea.a(AppointmentState.Focus);
+					appDrawingArea.State = AppointmentState.Focus;
 				else
-					appDrawingArea.a(AppointmentState.Normal);
+					appDrawingArea.State = AppointmentState.Normal;
 
-				appDrawingArea.n = false;
-				appDrawingArea.jz = Rectangle.Empty;
-				appDrawingArea.a(app);
-				appDrawingArea.a(60 / (int)interval);
-				appDrawingArea.kg = app.StartTime;
-				appDrawingArea.kf = rowHeight;
-				appDrawingArea.c(true); appDrawingArea.f(true);
-				appDrawingArea.e(false);
-				appDrawingArea.IsAllDayAppointment = true;
-				appDrawingArea.d(false);
+				appDrawingArea.InHeader = false;
+				appDrawingArea.Bounds = Rectangle.Empty;
+				appDrawingArea.Appointment = app;
+				appDrawingArea.RowsPerHour = 60 / (int)interval;
+				appDrawingArea.date = app.StartTime;
+				appDrawingArea.rowHeight = rowHeight;
+				appDrawingArea.HasLeftBound = true; appDrawingArea.HasRightBound = true;
+				appDrawingArea.IsSelected = false;
+				appDrawingArea.AllDay = true;
+				appDrawingArea.Captured = false;
 				appDrawingArea.LeftMarginColor = Color.Empty;
-				appDrawingArea.kz = Color.Empty;
+				appDrawingArea.foreColor = Color.Empty;
 				appDrawingArea.MouseDownHoverActive = true;
 			}
 

@@ -454,7 +454,7 @@ namespace Janus.Windows.Schedule
 					// The pending abz is released before the date changes.
 					if (pressedRenderer != null)
 					{
-						pressedRenderer.Release();
+						pressedRenderer.StopToolTip();
 						pressedRenderer = null;
 					}
 

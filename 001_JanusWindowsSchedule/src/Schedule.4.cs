@@ -980,7 +980,7 @@ namespace Janus.Windows.Schedule
             // appointment, the call reports success and moves nothing.
             if (this.pressedRenderer != null)
             {
-                nextAppointment = this.pressedRenderer.GetAppointment();
+                nextAppointment = this.pressedRenderer.Appointment;
                 appointmentsStartDayTime = nextAppointment.StartTime;
                 if (!this.HasEditingAppointment())
                     return true;
@@ -1140,7 +1140,7 @@ namespace Janus.Windows.Schedule
                     ScheduleAppointment nextAppointment = null;
                     if (this.pressedRenderer != null)
                     {
-                        nextAppointment = this.pressedRenderer.GetAppointment();
+                        nextAppointment = this.pressedRenderer.Appointment;
                         if (!this.HasEditingAppointment())
                             return true;
                     }

@@ -161,7 +161,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (pressedRenderer != null && !agf)
 						{
-							pressedRenderer.ayq();
+							pressedRenderer.BeginTextEdit();
 						}
 						return true;
 					}
@@ -365,20 +365,20 @@ namespace Janus.Windows.Schedule
 			return true;
 		}
 
-		private JNSS a(ScheduleAppointment appointment)
+		private AppointmentRenderer a(ScheduleAppointment appointment)
 		{
-			foreach (JNSS item in dayItems)
+			foreach (AppointmentRenderer item in dayItems)
 			{
-				if (item.a() == appointment)
+				if (item.Appointment == appointment)
 				{
 					return item;
 				}
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in monthItems)
+				foreach (AppointmentRenderer item2 in monthItems)
 				{
-					if (item2.a() == appointment)
+					if (item2.Appointment == appointment)
 					{
 						return item2;
 					}
@@ -408,12 +408,12 @@ namespace Janus.Windows.Schedule
 					empty.X = 0;
 					if (empty.Contains(x, item.rz.Top))
 					{
-						return item.a();
+						return item.Appointment;
 					}
 				}
 				else if (item.rz.Contains(x, y))
 				{
-					return item.a();
+					return item.Appointment;
 				}
 			}
 			return null;
@@ -437,25 +437,25 @@ namespace Janus.Windows.Schedule
 						empty.X = 0;
 						if (acf.Bounds.Contains(location) && empty.Contains(location.X, item.rz.Top))
 						{
-							return item.a().Date;
+							return item.Appointment.Date;
 						}
 						if (empty.Contains(location.X, item.rz.Top))
 						{
-							foreach (JNSAJ item2 in item.a())
+							foreach (JNSAJ item2 in item.Appointment)
 							{
 								empty = item2.uz;
 								empty.Width += empty.Left;
 								empty.X = 0;
 								if (empty.Contains(location.X, location.Y))
 								{
-									return item.a().Date.Add(item2.a().TimeOfDay);
+									return item.Appointment.Date.Add(item2.Appointment.TimeOfDay);
 								}
 							}
 						}
 					}
 					else if (item.rz.Contains(location.X, location.Y))
 					{
-						return item.a().Date;
+						return item.Appointment.Date;
 					}
 				}
 				return DateTime.MinValue;
@@ -517,7 +517,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void b(JNSS item)
+		internal void b(AppointmentRenderer item)
 		{
 			if (pressedRenderer != null && pressedRenderer != item)
 			{
@@ -525,18 +525,18 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void a(JNSS item, string text)
+		internal void a(AppointmentRenderer item, string text)
 		{
 			// If the text matches ignoring case, the appointment's own casing is used. The caret
 			// is placed at the end.
-			bool flag = string.Compare(item.a().Text, text, ignoreCase: true) == 0;
-			if (b(item.a(), text))
+			bool flag = string.Compare(item.Appointment.Text, text, ignoreCase: true) == 0;
+			if (b(item.Appointment, text))
 			{
 				if (flag)
 				{
-					text = item.a().Text;
+					text = item.Appointment.Text;
 				}
-				a(new JNSAC(this, item.a(), xy));
+				a(new JNSAC(this, item.Appointment, xy));
 				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
 					acf.Controls.Add(appointmentEditor);
@@ -551,7 +551,7 @@ namespace Janus.Windows.Schedule
 				System.Drawing.Graphics val = CreateGraphics();
 				try
 				{
-					item.a(val, appointmentEditor);
+					item.SetPanelBounds(val, appointmentEditor);
 				}
 				finally
 				{
@@ -560,8 +560,8 @@ namespace Janus.Windows.Schedule
 						val.Dispose();
 					}
 				}
-				appointmentEditor.sd.BackColor = item.ky;
-				appointmentEditor.sd.ForeColor = item.kz;
+				appointmentEditor.sd.BackColor = item.backColor;
+				appointmentEditor.sd.ForeColor = item.foreColor;
 				appointmentEditor.sd.Text = text;
 				((TextBoxBase)appointmentEditor.sd).SelectionStart = text.Length;
 				((TextBoxBase)appointmentEditor.sd).ScrollToCaret();
@@ -855,7 +855,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (JNSAA item in acj)
 			{
-				if (item.a() == date)
+				if (item.Appointment == date)
 				{
 					Invalidate(item.rz);
 				}
@@ -866,7 +866,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (JNSAA item in acj)
 			{
-				if (item.a() == date.Date)
+				if (item.Appointment == date.Date)
 				{
 					return item;
 				}
@@ -878,7 +878,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (JNSAA item in acj)
 			{
-				if (item.a() == date.Date && owner != null && !(item.a() == null) && item.a().Equals(owner))
+				if (item.Appointment == date.Date && owner != null && !(item.Appointment == null) && item.Appointment.Equals(owner))
 				{
 					return item;
 				}
@@ -956,24 +956,24 @@ namespace Janus.Windows.Schedule
 		{
 			au();
 			agd = false;
-			foreach (JNSS item in dayItems)
+			foreach (AppointmentRenderer item in dayItems)
 			{
-				if (item.jz.Contains(e.X, e.Y))
+				if (item.Bounds.Contains(e.X, e.Y))
 				{
-					item.a(e);
+					item.OnMouseUp(e);
 					base.OnMouseUp(e);
 					return;
 				}
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in monthItems)
+				foreach (AppointmentRenderer item2 in monthItems)
 				{
-					if (item2.jz.Contains(e.X, e.Y))
+					if (item2.Bounds.Contains(e.X, e.Y))
 					{
-						d(item2.a());
-						d(item2.kg.Date);
-						item2.a(e);
+						d(item2.Appointment);
+						d(item2.date.Date);
+						item2.OnMouseUp(e);
 						base.OnMouseUp(e);
 						return;
 					}
@@ -981,7 +981,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (D() != null)
 			{
-				D().m = false;
+				D().mouseDown = false;
 			}
 			base.OnMouseUp(e);
 		}
@@ -1007,7 +1007,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (D() != null)
 				{
-					D().b(EventArgs.Empty);
+					D().OnMouseLeave(EventArgs.Empty);
 				}
 				aby = appointment;
 			}
@@ -1017,19 +1017,19 @@ namespace Janus.Windows.Schedule
 		/// An appointment can have several items. The item whose kg.Date equals abx is preferred.
 		/// Otherwise the last match is returned, or null when aby is null.
 		/// </summary>
-		internal JNSS D()
+		internal AppointmentRenderer D()
 		{
 			if (aby == null)
 			{
 				return null;
 			}
-			JNSS jNSS = null;
-			foreach (JNSS item in dayItems)
+			AppointmentRenderer jNSS = null;
+			foreach (AppointmentRenderer item in dayItems)
 			{
-				if (item.a().Equals(aby))
+				if (item.Appointment.Equals(aby))
 				{
 					jNSS = item;
-					if (item.kg.Date == abx)
+					if (item.date.Date == abx)
 					{
 						return item;
 					}
@@ -1037,12 +1037,12 @@ namespace Janus.Windows.Schedule
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in monthItems)
+				foreach (AppointmentRenderer item2 in monthItems)
 				{
-					if (item2.a().Equals(aby))
+					if (item2.Appointment.Equals(aby))
 					{
 						jNSS = item2;
-						if (item2.kg.Date == abx)
+						if (item2.date.Date == abx)
 						{
 							return item2;
 						}
@@ -1057,34 +1057,34 @@ namespace Janus.Windows.Schedule
 			base.OnMouseMove(e);
 			if (e.Button == MouseButtons.Left && D() != null)
 			{
-				if (D().m)
+				if (D().mouseDown)
 				{
-					D().b(e);
+					D().OnMouseMove(e);
 					return;
 				}
 			}
 			else
 			{
-				foreach (JNSS item in dayItems)
+				foreach (AppointmentRenderer item in dayItems)
 				{
-					if (item.jz.Contains(e.X, e.Y))
+					if (item.Bounds.Contains(e.X, e.Y))
 					{
-						d(item.a());
-						d(item.kg.Date);
-						item.b(e);
+						d(item.Appointment);
+						d(item.date.Date);
+						item.OnMouseMove(e);
 						return;
 					}
 				}
 			}
 			if (view == ScheduleView.DayView)
 			{
-				foreach (JNSS item2 in monthItems)
+				foreach (AppointmentRenderer item2 in monthItems)
 				{
-					if (item2.jz.Contains(e.X, e.Y))
+					if (item2.Bounds.Contains(e.X, e.Y))
 					{
-						d(item2.a());
-						d(item2.kg.Date);
-						item2.b(e);
+						d(item2.Appointment);
+						d(item2.date.Date);
+						item2.OnMouseMove(e);
 						return;
 					}
 				}
@@ -1340,7 +1340,7 @@ namespace Janus.Windows.Schedule
 				currentAppointment = appointment;
 				currentAppointment.Selected = true;
 				EnsureVisible(appointment);
-				JNSS jNSS = a(appointment);
+				AppointmentRenderer jNSS = a(appointment);
 				if (jNSS == null)
 				{
 					if (view == ScheduleView.DayView)

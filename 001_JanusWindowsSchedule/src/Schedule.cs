@@ -167,7 +167,7 @@ namespace Janus.Windows.Schedule
 		internal bool keyboardNavigating;
 		private TimeHintOnAppointments timeHintOnAppointments;
 		internal bool dragging;
-		private bool dragStarted;
+		internal bool dragStarted;
 		private DateTime dragStartTime;
 		internal DragType dragType;
 		internal ScheduleAppointment draggedAppointment;
