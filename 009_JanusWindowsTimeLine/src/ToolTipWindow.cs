@@ -651,23 +651,23 @@ namespace Janus.Windows.TimeLine
             IntPtr bitmapHandleOld = NativeMethods.SelectObject(memHandle, bitmapHandle);
 
             NativeMethods.POINTSTRUCT windowPosition;
-            windowPosition.a = pt.X;
-            windowPosition.b = pt.Y;
+            windowPosition.x = pt.X;
+            windowPosition.y = pt.Y;
 
             NativeMethods.POINTSTRUCT graphicsPosition;
-            graphicsPosition.a = 0;
-            graphicsPosition.b = 0;
+            graphicsPosition.x = 0;
+            graphicsPosition.y = 0;
 
             NativeMethods.SIZE windowSize;
-            windowSize.a = this.Size.Width;
-            windowSize.b = this.Size.Height;
+            windowSize.cx = this.Size.Width;
+            windowSize.cy = this.Size.Height;
 
             NativeMethods.BLENDFUNCTION blendData;
             blendData = new NativeMethods.BLENDFUNCTION();
-            blendData.a = 0;
-            blendData.c = this.transitionAlpha;
-            blendData.b = 0;
-            blendData.d = 1;
+            blendData.BlendOp = 0;
+            blendData.SourceConstantAlpha = this.transitionAlpha;
+            blendData.BlendFlags = 0;
+            blendData.AlphaFormat = 1;
 
             NativeMethods.UpdateLayeredWindow(this.Handle, windowHandle, ref windowPosition, ref windowSize, memHandle, ref graphicsPosition, 0, ref blendData, 2);
 
@@ -692,7 +692,7 @@ namespace Janus.Windows.TimeLine
 
             NativeMethods.GetWindowRect(m.HWnd, ref rc);
 
-            Rectangle rectangle = new Rectangle(0, 0, rc.c - rc.a, rc.d - rc.b);
+            Rectangle rectangle = new Rectangle(0, 0, rc.right - rc.left, rc.bottom - rc.top);
             Graphics gfx = Utilities.GraphicsFromHdc(hdc);
             // Drawing goes to a bitmap first and is copied in one step, which avoids flicker.
             Bitmap image = new Bitmap(rectangle.Width, rectangle.Height);
