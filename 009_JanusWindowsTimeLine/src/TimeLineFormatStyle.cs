@@ -44,25 +44,25 @@ namespace Janus.Windows.TimeLine
 			// GetDefaultFore, which depends on predefinedStyle. Each fallback here matches the
 			// value that Serialize leaves out, so a style written and read back keeps its
 			// settings.
-			this.predefinedStyle = (PredefinedStyle)info.GetPropertyValue("predefinedStyle", typeof(PredefinedStyle), PredefinedStyle.None);
-			this.back = (Color)info.GetPropertyValue("back", typeof(Color), Color.Empty);
-			this.fontBold = (TriState)info.GetPropertyValue("fontBold", typeof(TriState), TriState.Empty);
-			this.fontItalic = (TriState)info.GetPropertyValue("fontItalic", typeof(TriState), TriState.Empty);
-			this.fontStrikeout = (TriState)info.GetPropertyValue("fontStrikeout", typeof(TriState), TriState.Empty);
-			this.fontUnderline = (TriState)info.GetPropertyValue("fontUnderline", typeof(TriState), TriState.Empty);
-			this.fore = (Color)info.GetPropertyValue("fore", typeof(Color), this.GetDefaultFore());
-			this.blend = (float)info.GetPropertyValue("blend", typeof(float), -1f);
-			this.blendGradient = (float)info.GetPropertyValue("blendGradient", typeof(float), -1f);
-			this.backGradient = (Color)info.GetPropertyValue("backGradient", typeof(Color), Color.Empty);
-			this.gradientMode = (BackgroundGradientMode)info.GetPropertyValue("gradientMode", typeof(BackgroundGradientMode), BackgroundGradientMode.Empty);
-			this.backColorAlphaMode = (AlphaMode)info.GetPropertyValue("backColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-			this.alpha = (int)info.GetPropertyValue("alpha", typeof(int), -1);
-			this.backgroundImage = (Image)info.GetPropertyValue("backgroundImage", typeof(Image), null);
-			this.backgroundImageDrawMode = (BackgroundImageDrawMode)info.GetPropertyValue("backgroundImageDrawMode", typeof(BackgroundImageDrawMode), BackgroundImageDrawMode.Empty);
-			this.font = (Font)info.GetPropertyValue("font", typeof(Font), null);
-            this.foreColorAlphaMode = (AlphaMode)info.GetPropertyValue("foreColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-            this.backgroundImage = (Image)info.GetPropertyValue("backgroundImage", typeof(Image), null);
-            this.backgroundImageDrawMode = (BackgroundImageDrawMode)info.GetPropertyValue("backgroundImageDrawMode", typeof(BackgroundImageDrawMode), BackgroundImageDrawMode.Empty);
+			this.predefinedStyle = (PredefinedStyle)JanusLayoutReader.GetPropertyValue(info, "predefinedStyle", typeof(PredefinedStyle), PredefinedStyle.None);
+			this.back = (Color)JanusLayoutReader.GetPropertyValue(info, "back", typeof(Color), Color.Empty);
+			this.fontBold = (TriState)JanusLayoutReader.GetPropertyValue(info, "fontBold", typeof(TriState), TriState.Empty);
+			this.fontItalic = (TriState)JanusLayoutReader.GetPropertyValue(info, "fontItalic", typeof(TriState), TriState.Empty);
+			this.fontStrikeout = (TriState)JanusLayoutReader.GetPropertyValue(info, "fontStrikeout", typeof(TriState), TriState.Empty);
+			this.fontUnderline = (TriState)JanusLayoutReader.GetPropertyValue(info, "fontUnderline", typeof(TriState), TriState.Empty);
+			this.fore = (Color)JanusLayoutReader.GetPropertyValue(info, "fore", typeof(Color), this.GetDefaultFore());
+			this.blend = (float)JanusLayoutReader.GetPropertyValue(info, "blend", typeof(float), -1f);
+			this.blendGradient = (float)JanusLayoutReader.GetPropertyValue(info, "blendGradient", typeof(float), -1f);
+			this.backGradient = (Color)JanusLayoutReader.GetPropertyValue(info, "backGradient", typeof(Color), Color.Empty);
+			this.gradientMode = (BackgroundGradientMode)JanusLayoutReader.GetPropertyValue(info, "gradientMode", typeof(BackgroundGradientMode), BackgroundGradientMode.Empty);
+			this.backColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(info, "backColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.alpha = (int)JanusLayoutReader.GetPropertyValue(info, "alpha", typeof(int), -1);
+			this.backgroundImage = (Image)JanusLayoutReader.GetPropertyValue(info, "backgroundImage", typeof(Image), null);
+			this.backgroundImageDrawMode = (BackgroundImageDrawMode)JanusLayoutReader.GetPropertyValue(info, "backgroundImageDrawMode", typeof(BackgroundImageDrawMode), BackgroundImageDrawMode.Empty);
+			this.font = (Font)JanusLayoutReader.GetPropertyValue(info, "font", typeof(Font), null);
+            this.foreColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(info, "foreColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+            this.backgroundImage = (Image)JanusLayoutReader.GetPropertyValue(info, "backgroundImage", typeof(Image), null);
+            this.backgroundImageDrawMode = (BackgroundImageDrawMode)JanusLayoutReader.GetPropertyValue(info, "backgroundImageDrawMode", typeof(BackgroundImageDrawMode), BackgroundImageDrawMode.Empty);
 		}
 
 		void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
@@ -1608,11 +1608,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.backColorAlphaMode);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.backColorAlphaMode);
             }
             set
             {
-                this.BackColorAlphaMode = EnumConverter.Convert(value);
+                this.BackColorAlphaMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1620,11 +1620,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.BackgroundGradientMode);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.BackgroundGradientMode);
             }
             set
             {
-                this.BackgroundGradientMode = EnumConverter.Convert(value);
+                this.BackgroundGradientMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1632,11 +1632,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.fontBold);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.fontBold);
             }
             set
             {
-                this.FontBold = EnumConverter.Convert(value);
+                this.FontBold = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1644,11 +1644,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.fontItalic);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.fontItalic);
             }
             set
             {
-                this.FontItalic = EnumConverter.Convert(value);
+                this.FontItalic = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1656,11 +1656,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.fontUnderline);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.fontUnderline);
             }
             set
             {
-                this.FontUnderline = EnumConverter.Convert(value);
+                this.FontUnderline = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1668,11 +1668,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.fontStrikeout);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.fontStrikeout);
             }
             set
             {
-                this.FontStrikeout = EnumConverter.Convert(value);
+                this.FontStrikeout = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
         Font IJanusFormatStyle.Font
@@ -1715,11 +1715,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.backgroundImageDrawMode);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.backgroundImageDrawMode);
             }
             set
             {
-                this.BackgroundImageDrawMode = EnumConverter.Convert(value);
+                this.BackgroundImageDrawMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1727,11 +1727,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return EnumConverter.Convert(this.foreColorAlphaMode);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.foreColorAlphaMode);
             }
             set
             {
-                this.ForeColorAlphaMode = EnumConverter.Convert(value);
+                this.ForeColorAlphaMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
