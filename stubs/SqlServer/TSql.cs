@@ -300,10 +300,11 @@ namespace SqlServerStub
                     if (Accept("INTO")) do { if (Cur.K != K.Var) throw Err(); s.Assign.Add(Cur.S.ToLowerInvariant()); p++; } while (AcceptOp(","));
                     return s;
                 }
-                case "GRANT": case "DENY": case "REVOKE": case "DBCC": case "CHECKPOINT": case "SETUSER": case "GO":
+                case "GRANT": case "DENY": case "REVOKE": case "DBCC": case "CHECKPOINT": case "SETUSER":
                     SkipToStatement(); return new Stmt { Kind = "noop" };
             }
             if (IsOp("(")) return QueryStmt();
+            if (p == 0 && Cur.K == K.Id) return Exec(); // a batch that starts with a procedure name runs it
             throw Err();
         }
 
