@@ -747,7 +747,8 @@ CREATE TABLE [dbo].[tblDeal] (
 	[ApprovalStatus] int NULL,
 	[DealNum] varchar(255) NULL,
 	[FileNumber] varchar(50) NULL,
-	[ApprovalStatusUC] int NULL
+	[ApprovalStatusUC] int NULL,
+	[IsPrivate] bit NULL DEFAULT 0
 )
 GO
 
@@ -813,7 +814,7 @@ CREATE TABLE [dbo].[tblDealBrokerageBid] (
 	[DealBrokerageBidDeleted] bit NULL DEFAULT 0,
 	[DealBrokerageBidHasMortgageContingency] bit NULL DEFAULT 0,
 	[DealBrokerageBidBidder] varchar(255) NULL,
-	[DealBrokerageBidSelect] varchar(255) NULL,
+	[DealBrokerageBidSelect] bit NULL DEFAULT 0,
 	[DealBrokerageBidBroker] varchar(255) NULL
 )
 GO
@@ -1677,7 +1678,9 @@ CREATE TABLE [dbo].[tblPropExpenseDetail] (
 	[PropExpenseDetailYear3] varchar(4) NULL,
 	[PropExpenseDetailAmount3] money NULL,
 	[PropExpenseDetailPropertyUC_FK] int NULL,
-	[PropExpenseDetailYear] varchar(255) NULL
+	[PropExpenseDetailYear] varchar(255) NULL,
+	[PropExpenseDetailPropExpenseUC_FK] int NULL,
+	[PropExpenseDetailAmount] money NULL
 )
 GO
 
