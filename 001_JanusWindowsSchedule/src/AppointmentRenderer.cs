@@ -458,7 +458,7 @@ namespace Janus.Windows.Schedule
 		// Clears the schedule's last clicked appointment if it is this one.
 		internal void ClearLastClicked()
 		{
-			if (this.schedule.y() != null && this.schedule.y().sf.Equals(this.appointment))
+			if (this.schedule.y() != null && this.schedule.y().solteza_Appointment.Equals(this.appointment))
 				this.schedule.z();
 		}
 
@@ -479,7 +479,7 @@ namespace Janus.Windows.Schedule
 			// The timer starts only when no appointment was clicked last or this one was, when the
 			// press landed in the body rather than a move strip, when the timer is not already
 			// running, and when at most one appointment is selected.
-			if (this.schedule.y() == null || this.schedule.y().sf.Equals(this.appointment)){
+			if (this.schedule.y() == null || this.schedule.y().solteza_Appointment.Equals(this.appointment)){
 				if (!this.toolTipTimer.Enabled && this.clickedInBody){
 					if (this.schedule.SelectedAppointments == null || this.schedule.SelectedAppointments.Count <= 1){
 						return true;
@@ -636,7 +636,7 @@ namespace Janus.Windows.Schedule
 			// effect of every condition before it.
 			foreach (ScheduleFormatCondition condition in this.schedule.FormatConditions)
 			{
-				if (condition.Enabled && condition.a(this.appointment))
+				if (condition.Enabled && condition.Evaluate(this.appointment))
 				{
 					if (condition.AllowMerge)
 					{
@@ -939,7 +939,7 @@ namespace Janus.Windows.Schedule
 			{
 				if(this.schedule.y() != null)
 				{
-					if(this.schedule.y().sf.Equals(this.appointment))
+					if(this.schedule.y().solteza_Appointment.Equals(this.appointment))
 					{
 						return false;
 					}

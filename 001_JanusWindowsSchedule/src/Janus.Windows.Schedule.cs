@@ -1054,7 +1054,7 @@ namespace Janus.Windows.Schedule
             {
                 if (sa.Schedule == null)
                     sa.forceSchedule = this;
-                if (FilterConditionApplied.Filter(sa))
+                if (FilterConditionApplied.Execute(sa))
                 {
                     appointments.AddInternal(sa);
                     sa.forceSchedule = null;

@@ -560,12 +560,12 @@ namespace Janus.Windows.Schedule
 						val.Dispose();
 					}
 				}
-				appointmentEditor.sd.BackColor = item.backColor;
-				appointmentEditor.sd.ForeColor = item.foreColor;
-				appointmentEditor.sd.Text = text;
-				((TextBoxBase)appointmentEditor.sd).SelectionStart = text.Length;
-				((TextBoxBase)appointmentEditor.sd).ScrollToCaret();
-				JNSAD.a(appointmentEditor.sd);
+				appointmentEditor.solteza_vTextbox.BackColor = item.backColor;
+				appointmentEditor.solteza_vTextbox.ForeColor = item.foreColor;
+				appointmentEditor.solteza_vTextbox.Text = text;
+				((TextBoxBase)appointmentEditor.solteza_vTextbox).SelectionStart = text.Length;
+				((TextBoxBase)appointmentEditor.solteza_vTextbox).ScrollToCaret();
+				JNSAD.a(appointmentEditor.solteza_vTextbox);
 			}
 			else
 			{
@@ -581,8 +581,8 @@ namespace Janus.Windows.Schedule
 		{
 			if (appointmentEditor != null)
 			{
-				ScheduleAppointment schedAppointment = appointmentEditor.sf;
-				string text = appointmentEditor.sd.Text;
+				ScheduleAppointment schedAppointment = appointmentEditor.solteza_Appointment;
+				string text = appointmentEditor.solteza_vTextbox.Text;
 				ValidatingAppointmentTextEventArgs validatingAppointmentTextEventArgs = new ValidatingAppointmentTextEventArgs(schedAppointment, text);
 				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
 				if (!validatingAppointmentTextEventArgs.Cancel)
@@ -591,7 +591,7 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					JNSAD.a(appointmentEditor.sd);
+					JNSAD.a(appointmentEditor.solteza_vTextbox);
 				}
 				return !validatingAppointmentTextEventArgs.Cancel;
 			}
@@ -619,8 +619,8 @@ namespace Janus.Windows.Schedule
 				{
 					abr = false;
 					a((Control)appointmentEditor, true);
-					appointmentEditor.sf.Text = appointmentEditor.sd.Text;
-					y(appointmentEditor.sf);
+					appointmentEditor.solteza_Appointment.Text = appointmentEditor.solteza_vTextbox.Text;
+					y(appointmentEditor.solteza_Appointment);
 					agf = false;
 					editedAppointment = null;
 					if (appointmentEditor != null)
@@ -650,7 +650,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (agf && appointmentEditor != null)
 			{
-				ScheduleAppointment sf = appointmentEditor.sf;
+				ScheduleAppointment sf = appointmentEditor.solteza_Appointment;
 				if (x())
 				{
 					sf.Selected = false;
@@ -1323,7 +1323,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (y() != null)
 			{
-				b(y().sf);
+				b(y().solteza_Appointment);
 			}
 		}
 

@@ -1283,7 +1283,7 @@ namespace Janus.Windows.Schedule
 	        // With no condition applied, every appointment passes.
 	        if(this.FilterConditionApplied != null)
 	        {
-	            if(!this.FilterConditionApplied.Evaluate(rk))
+	            if(!this.FilterConditionApplied.Execute(rk))
 	            {
 	                return false;
 	            }

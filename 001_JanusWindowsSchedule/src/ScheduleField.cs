@@ -172,7 +172,7 @@ namespace Janus.Windows.Schedule
 					{
 						// A filter that uses this field is reset before rebinding, so it is not
 						// applied against the changed binding.
-						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.HasField(this))
+						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.ReferenceColumnOf(this))
 							this.Schedule.ResetFilterCondition();
 						this.Schedule.RebindFields();
 					}
@@ -187,7 +187,7 @@ namespace Janus.Windows.Schedule
 						key = "";
 					if (this.Schedule != null)
 					{
-						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.HasField(this))
+						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.ReferenceColumnOf(this))
 							this.Schedule.ResetFilterCondition();
 						this.Schedule.RebindFields();
 					}
@@ -212,7 +212,7 @@ namespace Janus.Windows.Schedule
 					compareIgnoreCase = value;
 					if (this.Schedule != null)
 					{
-						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.HasField(this))
+						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.ReferenceColumnOf(this))
 							this.Schedule.ResetFilterCondition();
 						this.Schedule.RebindFields();
 					}

@@ -167,7 +167,7 @@ namespace Janus.Windows.Schedule
 
         #region Members
 
-        internal JanusSchedule owner;
+        internal IScheduleOwner owner;
         internal Schedule schedule = null;
         internal ScheduleFilterConditionCollection parentCollection = null;
         private ScheduleField field;
@@ -261,7 +261,7 @@ namespace Janus.Windows.Schedule
             {
                 Schedule s;
                 if (parentCollection != null)
-                    s = parentCollection.ParentCondition().Schedule;
+                    s = parentCollection.m_ownerCondition.Schedule;
                 else if (owner == null)
                     s = null;
                 else
@@ -662,7 +662,7 @@ namespace Janus.Windows.Schedule
             object valueRow; // The value in the datarow
             // In bound mode the value comes from the appointment itself. Otherwise the appointment
             // needs a data row, and without one the condition fails rather than passing.
-            if (appointment.IsBoundMode())
+            if (appointment.HasValues)
                 valueRow = appointment.GetValue(field);
             else
             {
@@ -900,7 +900,7 @@ namespace Janus.Windows.Schedule
             if (conditions != null)
             {
                 clone.conditions = (ScheduleFilterConditionCollection)((ICloneable)conditions).Clone();
-                clone.conditions.SetParentCondition(clone);
+                clone.conditions.m_ownerCondition = clone;
             }
             return clone;
         }
@@ -969,7 +969,7 @@ namespace Janus.Windows.Schedule
             valueField1 = null;
             valueField2 = null;
             negation = false;
-            conditions.ClearConditions();
+            conditions.Clear();
         }
 
         /// <summary>
@@ -1121,7 +1121,7 @@ namespace Janus.Windows.Schedule
             get
             {
                 if (parentCollection != null)
-                    return parentCollection.ParentCondition();
+                    return parentCollection.m_ownerCondition;
                 return null;
             }
         }

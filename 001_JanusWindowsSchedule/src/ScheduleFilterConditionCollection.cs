@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
     {
         ArrayList m_conditions;
         internal Schedule m_schedule = null;
-        ScheduleFilterCondition m_ownerCondition;
+        internal ScheduleFilterCondition m_ownerCondition;
         string IJanusXmlLayoutsSupport.Identifier { get { return null; } }
         bool IJanusXmlLayoutsSupport.IsCollection { get { return true; } }
         /// <summary>
@@ -31,12 +31,12 @@ namespace Janus.Windows.Schedule
                 // The owner's parent is set only while the object deserializes and is then
                 // cleared. This lets the condition resolve against the parent without counting as
                 // attached, which the add checks would otherwise reject.
-                condition.parentCondition = m_ownerCondition.parentCondition;
+                condition.owner = m_ownerCondition.owner;
                 propertyValue.DeserializeObject(condition);
-                condition.parentCondition = null;
+                condition.owner = null;
                 m_conditions.Add(condition);
                 // Owner is set after the list insert. The usual Add checks are not run here.
-                condition.m_owner = this;
+                condition.parentCollection = this;
             }
         }
         /// <summary>
@@ -108,7 +108,7 @@ namespace Janus.Windows.Schedule
             {
                 ScheduleFilterCondition c = (ScheduleFilterCondition)newValue;
 
-                if (c.parentCondition != null || c.m_owner != null)
+                if (c.owner != null || c.parentCollection != null)
                     throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
             }
         }
@@ -159,11 +159,11 @@ namespace Janus.Windows.Schedule
         /// </summary>
         void ValidateAddRemoveScheduleApply()
         {
-            if (m_ownerCondition != null && m_ownerCondition.parentCondition != null)
-                throw new InvalidOperationException(ScheduleFilterCondition.ModifyErrorMessage);
+            if (m_ownerCondition != null && m_ownerCondition.owner != null)
+                throw new InvalidOperationException(ScheduleFilterCondition.immutableProperty);
 
             foreach (ScheduleFilterCondition condition in this)
-                condition.m_owner = null;
+                condition.parentCollection = null;
         }
         internal void Clear()
         {
@@ -174,29 +174,29 @@ namespace Janus.Windows.Schedule
         {
             // Edits are blocked only when the chain leads to a live Schedule. While the Schedule
             // is initializing, loading can still populate the list.
-            if (m_ownerCondition != null && m_ownerCondition.parentCondition != null && m_ownerCondition.parentCondition is Schedule && m_ownerCondition.Schedule != null &&
+            if (m_ownerCondition != null && m_ownerCondition.owner != null && m_ownerCondition.owner is Schedule && m_ownerCondition.Schedule != null &&
                 !m_ownerCondition.Schedule.IsInitializing)
-                throw new InvalidOperationException(ScheduleFilterCondition.ModifyErrorMessage);
+                throw new InvalidOperationException(ScheduleFilterCondition.immutableProperty);
 
             ScheduleFilterCondition c = (ScheduleFilterCondition)value;
             // A condition cannot be nested inside its own collection.
             if (c == m_ownerCondition)
                 throw new InvalidOperationException(global::b.a("ᒪᒉᒯᓒᓕᓝᓎᓛᒉᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓌᓊᓗᒉᓋᓎᒉᓒᓝᓜᒉᓘᓠᓗᒉᓙᓊᓛᓎᓗᓝᒗ"));
-            if (c.m_owner != null || c.parentCondition != null)
+            if (c.parentCollection != null || c.owner != null)
                 throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᒯᓒᓕᓝᓎᓛᒬᓘᓗᓍᓒᓝᓒᓘᓗᒉᓊᓕᓛᓎᓊᓍᓢᒉᓋᓎᓕᓘᓗᓐᓜᒉᓝᓘᒉᓊᓗᓘᓝᓑᓎᓛᒉᓘᓋᓓᓎᓌᓝᒗ"));
         }
         void ValidateConditionForAdded(int index, object value)
         {
-            ((ScheduleFilterCondition)value).m_owner = this;
+            ((ScheduleFilterCondition)value).parentCollection = this;
         }
         void ValidateConditionForAdd(object c)
         {
-            if (m_ownerCondition != null && m_ownerCondition.parentCondition != null)
-                throw new InvalidOperationException(ScheduleFilterCondition.ModifyErrorMessage);
+            if (m_ownerCondition != null && m_ownerCondition.owner != null)
+                throw new InvalidOperationException(ScheduleFilterCondition.immutableProperty);
         }
         void ValidateConditionForRemove(object c)
         {
-             ((ScheduleFilterCondition)c).m_owner = null;
+             ((ScheduleFilterCondition)c).parentCollection = null;
         }
 
         #region ICollection Members

@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
     /// holds.
     /// </summary>
     [TypeConverter(typeof(Janus.Windows.Schedule.Design.ScheduleFormatConditionConverter))]
-    public class ScheduleFormatCondition : IFormatStyleOwner, ICloneable, IScheduleFieldOwner, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusFormatCondition
+    public class ScheduleFormatCondition : IFormatStyleOwner, ICloneable, IScheduleFieldOwner, IScheduleOwner, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusFormatCondition
     {
         string IJanusXmlLayoutsSupport.Identifier { get { return key; }}
         bool IJanusXmlLayoutsSupport.IsCollection { get { return false;} }
@@ -43,7 +43,7 @@ namespace Janus.Windows.Schedule
                 m_parentCondition = new ScheduleFilterCondition();
                 // The back-link to this rule is set before the nested filter deserializes, so the
                 // filter can reach its context during the load.
-                m_parentCondition.parentCondition = this;
+                m_parentCondition.owner = this;
                 propertyValue.DeserializeObject(m_parentCondition);
             }
             else
@@ -419,10 +419,10 @@ namespace Janus.Windows.Schedule
                 if (m_parentCondition != value)
                 {
                     if (m_parentCondition != null)
-                        m_parentCondition.parentCondition = null;
+                        m_parentCondition.owner = null;
                     m_parentCondition = value;
                     if (m_parentCondition != null)
-                        m_parentCondition.parentCondition = this;
+                        m_parentCondition.owner = this;
                 }
             }
         }
@@ -437,13 +437,13 @@ namespace Janus.Windows.Schedule
             // The nested filter takes precedence, so the field comparison is ignored while a
             // filter is set.
             if (m_parentCondition != null)
-                return m_parentCondition.Evaluate(Appoinment);
+                return m_parentCondition.Execute(Appoinment);
             if (m_field == null)
                 return false;
             object objectField;
             // Unbound appointments read the value directly. Bound ones need a DataRow, otherwise
             // they do not match.
-            if (Appoinment.IsUnbound())
+            if (Appoinment.HasValues)
                 objectField = Appoinment.GetValue((ScheduleField)m_field);
             else if (obj == null)
                 return false;
@@ -519,7 +519,7 @@ namespace Janus.Windows.Schedule
             get
             {
                 if (m_owner != null)
-                    return m_owner.m_schedule;
+                    return m_owner.amm;
                 return null;
             }
         }
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
         internal void Invalidate()
         {
             if (m_owner != null)
-                m_owner.m_schedule.Invalidate();
+                m_owner.amm.Invalidate();
         }
 
         #region IJanusFormatCondition Members

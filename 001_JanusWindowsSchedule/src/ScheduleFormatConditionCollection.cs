@@ -44,10 +44,10 @@ namespace Janus.Windows.Schedule
                 // per item; one repaint is requested after the loop instead.
                 base.InnerList.Add(formatCondition);
 
-                formatCondition.Collection = this;
+                formatCondition.m_owner = this;
                 // The index is assigned before the properties are read, so it reflects the
                 // position in the layout rather than any stored value.
-                formatCondition.Index = i;
+                formatCondition.m_index = i;
                 i++;
 
                 properyValue.DeserializeObject(formatCondition);
@@ -99,10 +99,10 @@ namespace Janus.Windows.Schedule
 
 		public void Add(ScheduleFormatCondition formatCondition)
 		{
-            formatCondition.Collection = this;
+            formatCondition.m_owner = this;
             // The index is taken before the item is added, so it equals the new item's position
             // (the count before adding, for example 3 when three items exist).
-            formatCondition.Index = ((ICollection)List).Count;
+            formatCondition.m_index = ((ICollection)List).Count;
             List.Add(formatCondition);
             // The insert hook already fires through List.Add; this extra call requests one more
             // repaint.
@@ -169,8 +169,8 @@ namespace Janus.Windows.Schedule
                 // consecutive indexes.
                 if (conditions[i] != null)
                 {
-                    conditions[i].Index = ((ICollection)List).Count;
-                    conditions[i].Collection = this;
+                    conditions[i].m_index = ((ICollection)List).Count;
+                    conditions[i].m_owner = this;
                     List.Add(conditions[i]);
                 }
             }
@@ -209,8 +209,8 @@ namespace Janus.Windows.Schedule
             // with index -1.
             foreach (ScheduleFormatCondition c in List)
             {
-                c.Index = -1;
-                c.Collection = null;
+                c.m_index = -1;
+                c.m_owner = null;
             }
         }
 
@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule
             for (int i = 0; i < this.Count; i++)
             {
                 // Index must stay equal to the item's position in the list.
-                this[i].Index = i;
+                this[i].m_index = i;
             }
         }
         protected override void OnInsertComplete(int index, object value)

@@ -2513,7 +2513,7 @@ namespace Janus.Windows.Schedule
 			Brush backBrush;
 			foreach(ScheduleFormatCondition condition in schedule.FormatConditions)
 			{
-				if(condition.Enabled && condition.IsMatch(box.GetAppointment()))
+				if(condition.Enabled && condition.Evaluate(box.GetAppointment()))
 				{
 					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)
@@ -2795,7 +2795,7 @@ namespace Janus.Windows.Schedule
 			Color borderColor = box.GetAppointment().BorderColor;
 			foreach(ScheduleFormatCondition condition in schedule.FormatConditions)
 			{
-				if(condition.Enabled && condition.IsMatch(box.GetAppointment()))
+				if(condition.Enabled && condition.Evaluate(box.GetAppointment()))
 				{
 					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)

@@ -18,7 +18,7 @@ namespace Janus.Windows.Schedule
 	TypeConverter(typeof(ScheduleStoredFilterConverter))
 	]
 	
-	public class ScheduleStoredFilter : ScheduleInternalComponent, IFilterCondition, IJanusXmlLayoutsSupport, IJanusStoredFilter				   
+	public class ScheduleStoredFilter : IScheduleOwner, IFilterCondition, IJanusXmlLayoutsSupport, IJanusStoredFilter				   
 	{			
 		private string key="";
 		
@@ -85,7 +85,7 @@ namespace Janus.Windows.Schedule
 			if (val != null)
 			{
 				this.fc = new ScheduleFilterCondition();
-				this.fc.Owner = this;
+				this.fc.owner = this;
 				val.DeserializeObject(this.fc);
 			}
 		}
@@ -191,7 +191,7 @@ namespace Janus.Windows.Schedule
 			{
 				// A condition can belong to only one object; assigning it to a second owner throws
 				// before any state changes.
-				if (value != null && value.Owner != null)
+				if (value != null && value.owner != null)
 				{
 					throw new InvalidOperationException("The filter condition is already owned by another object.\nTo assign the same filter condition to multiple objects, create a new instance for each object and assign the same filter condition to the Root instance of each filter condition");
 				}
@@ -201,7 +201,7 @@ namespace Janus.Windows.Schedule
                 if (value != this.fc)
                 {
                     this.fc = value;
-                    if (this.fc != null) this.fc.Owner = this;
+                    if (this.fc != null) this.fc.owner = this;
                 }
 			}
 		}

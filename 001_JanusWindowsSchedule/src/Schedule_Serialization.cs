@@ -149,7 +149,7 @@ namespace Janus.Windows.Schedule
 					this.filterCondition = new ScheduleFilterCondition();
 					// The link back to this control is set before deserializing, while the
 					// condition is being filled.
-					this.filterCondition.FilterCondition.all = this;
+					this.filterCondition.FilterCondition.owner = this;
 					propertyValue.DeserializeObject((ScheduleFilterCondition)this.filterCondition);
 					FilterConditionChanged();
 				}
@@ -160,7 +160,7 @@ namespace Janus.Windows.Schedule
 					// its previous value.
 					foreach (ScheduleStoredFilter filter in this.storedFilters)
 					{
-						if (filter.IsSelected())
+						if (filter.Applied)
 						{
 							this.filterCondition = filter;
 							break;

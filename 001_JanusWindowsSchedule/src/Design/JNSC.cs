@@ -156,7 +156,7 @@ namespace Janus.Windows.Schedule.Design
         {
             ScheduleStoredFilter obj = new ScheduleStoredFilter();
             obj.Key = GetUniqueKey(typeof(ScheduleStoredFilter), "CustomFilter", 1);
-            obj.SetCollection((ScheduleStoredFilterCollection)Collection);
+            obj.Owner = (ScheduleStoredFilterCollection)Collection;
 			NewObject(obj);
 		}
 
@@ -184,7 +184,7 @@ namespace Janus.Windows.Schedule.Design
 		private void NewFormatCondition()
 		{
 			ScheduleFormatCondition obj = new ScheduleFormatCondition();
-			obj.Collection = (ScheduleFormatConditionCollection)Collection;
+			obj.m_owner = (ScheduleFormatConditionCollection)Collection;
 			obj.Key = GetUniqueKey(typeof(ScheduleFormatCondition), "FormatCondition", 1);
 			NewObject(obj);
 		}
@@ -266,7 +266,7 @@ namespace Janus.Windows.Schedule.Design
             for (int i = 0; i < objects.Count; i++)
             {
                 ScheduleFormatCondition formatCondition = (ScheduleFormatCondition)objects[i];
-                if (!formatCondition.Validate(((ScheduleFormatConditionCollection)Collection).Schedule))
+                if (!formatCondition.IsValid(((ScheduleFormatConditionCollection)Collection).Schedule))
                 {
                     list.SelectedIndex = i;
                     MessageBox.Show("One of the conditions values are not valid." +
@@ -297,7 +297,7 @@ namespace Janus.Windows.Schedule.Design
             ScheduleFormatCondition[] items = new ScheduleFormatCondition[objects.Count];
             objects.CopyTo(items);
             foreach (ScheduleFormatCondition item in items)
-                item.Collection = null;
+                item.m_owner = null;
             coll.AddRange(items);
             ((ISupportInitialize)coll.Schedule).EndInit();
 
@@ -312,7 +312,7 @@ namespace Janus.Windows.Schedule.Design
                 ScheduleStoredFilter filterCondition = (ScheduleStoredFilter)objects[i];
                 if (filterCondition.FilterCondition != null)
                 {
-                    if (!filterCondition.FilterCondition.Validate(schedule))
+                    if (!filterCondition.FilterCondition.IsSourceChangeable(schedule))
                     {
                         list.SelectedIndex = i;
                         MessageBox.Show("One of the conditions values are not valid." +
@@ -345,9 +345,9 @@ namespace Janus.Windows.Schedule.Design
 			ScheduleStoredFilter[] items = new ScheduleStoredFilter[objects.Count];
 			objects.CopyTo(items);
 			foreach (ScheduleStoredFilter item in items)
-                item.SetCollection(null);
+                item.Owner = null;
 			coll.AddRange(items);
-            if (coll.Schedule.FilterCondition == null && currentFilter != null && currentFilter.GetCollection() == coll)
+            if (coll.Schedule.FilterCondition == null && currentFilter != null && currentFilter.Owner == coll)
                 coll.Schedule.FilterCondition = currentFilter;
 
 			((ISupportInitialize)coll.Schedule).EndInit();
