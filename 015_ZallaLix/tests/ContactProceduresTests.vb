@@ -162,7 +162,7 @@ Public Class ContactProceduresTests
     End Sub
 
     <Fact>
-    Public Sub ReverseSearchFindsTheProfilesWhoseRangesHoldTheValues()
+    Public Sub ProfileSearchesMatchPropertiesAndProfilesByTypesAndRanges()
         Dim contact As Long = NewContact("Reverse, Ray")
         Dim da As New SRDAABookProfile(Company, App)
         Dim buyer As New clsAddressBookProfileBuyerCommercial
@@ -189,6 +189,28 @@ Public Class ContactProceduresTests
         search.ABookProfilePropertyTypes = "9103"
         found = da.SearchProfileReverse(search, False, False, "")
         Assert.DoesNotContain(found.Rows.Cast(Of DataRow)(), Function(r) CLng(r("Hidden_ProfileUC")) = CLng(buyer.ABookProfileUC))
+        ' The forward search lists the properties of the profile's types inside its square-foot range.
+        buyer.SqFtFrom = "500"
+        buyer.SqFtTo = "2000"
+        da.SaveABookProfile(buyer)
+        Dim dp As New SYSATRAProperty(Company, App)
+        Dim prop As New clsProperty
+        For i As Integer = 1 To clsProperty.NUM_PARTS
+            prop.InitializedPart(i) = False
+        Next
+        prop.PropertyFileAsName = "Reverse Lofts"
+        prop.PropertyClassificationUC_FK = "9101"
+        prop.PropertySqFeet = "1500"
+        dp.SaveProperty(prop)
+        Dim props As DataTable = Nothing
+        Assert.True(da.SearchProfile(props, buyer, "", ""))
+        Assert.Contains(props.Rows.Cast(Of DataRow)(), Function(r) CLng(r("PropertyUC")) = CLng(prop.PropertyUC))
+        prop.PropertySqFeet = "2500"
+        dp.SaveProperty(prop)
+        props = Nothing
+        da.SearchProfile(props, buyer, "", "")
+        Assert.True(props Is Nothing OrElse Not props.Rows.Cast(Of DataRow)().Any(Function(r) CLng(r("PropertyUC")) = CLng(prop.PropertyUC)))
+
         ' An inactive profile is found only when inactive ones are asked for.
         buyer.ABookProfileDealStatusIsActive = "False"
         da.SaveABookProfile(buyer)

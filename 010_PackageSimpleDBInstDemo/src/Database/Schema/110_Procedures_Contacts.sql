@@ -510,7 +510,7 @@ GO
 
 -- The properties that fit the profile: its property types (classification keys), states, cities and neighborhoods
 -- (keys of tblState, tblCity, tblNeighborhood; an empty list does not filter) and, for buyers and investors, its
--- price and square-foot ranges. The columns are the ones PropertyList shows; Hidden_Exported is 1 where a deal on
+-- price and square-foot ranges (a property without a price or size is not held to them). The columns are the ones PropertyList shows; Hidden_Exported is 1 where a deal on
 -- the property already names the profile's contact. @UserUCs '' or '0': every property; else private properties
 -- only of those salespeople.
 CREATE PROCEDURE usp_SearchProfile
@@ -570,10 +570,10 @@ WHERE @ContactUC IS NOT NULL
 	AND (@Cities = '' OR EXISTS (SELECT * FROM tblCity C WHERE CHARINDEX(',' + CAST(C.CityUC AS varchar(20)) + ',', ',' + @Cities + ',') > 0
 		AND C.City = P.PropertyCity))
 	AND (@Hoods = '' OR CHARINDEX(',' + CAST(P.PropertyNeighborhoodUC_FK AS varchar(20)) + ',', ',' + @Hoods + ',') > 0)
-	AND (@PriceFrom IS NULL OR CAST(NULLIF(PF.PropertyFinancialsPurchasePrice, '') AS money) >= @PriceFrom)
-	AND (@PriceTo IS NULL OR CAST(NULLIF(PF.PropertyFinancialsPurchasePrice, '') AS money) <= @PriceTo)
-	AND (@SqFtFrom IS NULL OR P.PropertySqFeet >= @SqFtFrom)
-	AND (@SqFtTo IS NULL OR P.PropertySqFeet <= @SqFtTo)
+	AND (@PriceFrom IS NULL OR ISNULL(PF.PropertyFinancialsPurchasePrice, '') = '' OR CAST(PF.PropertyFinancialsPurchasePrice AS money) >= @PriceFrom)
+	AND (@PriceTo IS NULL OR ISNULL(PF.PropertyFinancialsPurchasePrice, '') = '' OR CAST(PF.PropertyFinancialsPurchasePrice AS money) <= @PriceTo)
+	AND (@SqFtFrom IS NULL OR P.PropertySqFeet IS NULL OR P.PropertySqFeet >= @SqFtFrom)
+	AND (@SqFtTo IS NULL OR P.PropertySqFeet IS NULL OR P.PropertySqFeet <= @SqFtTo)
 	AND (@UserUCs IN ('', '0') OR ISNULL(P.PropertyPrivate, 0) = 0
 		OR EXISTS (SELECT * FROM tblPropertyRelatedSalespeople RS WHERE RS.PropertyRelatedSalespeoplePropertyUC_FK = P.PropertyUC
 			AND CHARINDEX(',' + CAST(RS.PropertyRelatedSalespeopleABookUC_FK AS varchar(20)) + ',', ',' + @UserUCs + ',') > 0))
