@@ -1121,7 +1121,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return timeLineFormatStyle;
+				return this.timeLineFormatStyle;
 			}
 		}
 
@@ -1456,7 +1456,7 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return appearance;
+				return this.appearance;
 			}
 			set
 			{
@@ -1467,9 +1467,9 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidEnumArgumentException();
 				}
 
-				if ( appearance != value )
+				if ( this.appearance != value )
 				{
-					appearance = value;
+					this.appearance = value;
 					base.Invalidate();
 				}
 			}

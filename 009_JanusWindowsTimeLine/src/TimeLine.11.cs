@@ -946,13 +946,13 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return imageList;
+				return this.imageList;
 			}
 			set
 			{
-				if (imageList != value)
+				if (this.imageList != value)
 				{
-					imageList = value;
+					this.imageList = value;
 					Invalidate();
 				}
 			}
@@ -1050,7 +1050,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (imageSource == ImageSource.ExternalImageList)
 				{
-					return imageList;
+					return this.imageList;
 				}
 				return internalImageList;
 			}
@@ -1115,9 +1115,9 @@ namespace Janus.Windows.TimeLine
 				{
 					if (imageSource == ImageSource.ExternalImageList)
 					{
-						if (imageList != null && groupRow.ImageIndex != -1)
+						if (this.imageList != null && groupRow.ImageIndex != -1)
 						{
-							return imageList.Images[groupRow.ImageIndex];
+							return this.imageList.Images[groupRow.ImageIndex];
 						}
 					}
 					else
@@ -1268,7 +1268,7 @@ namespace Janus.Windows.TimeLine
 				{
 					gradientColor = defaultRowHeaderStyle.BackColorGradient;
 				}
-				HeaderButtonPainter.Draw(g, mergedBounds, false, false, appearance, gradientColor, bBackColor);
+				HeaderButtonPainter.Draw(g, mergedBounds, false, false, this.appearance, gradientColor, bBackColor);
 			}
            
 			if (previousRow != null)
@@ -1324,7 +1324,7 @@ namespace Janus.Windows.TimeLine
 			{
 				DrawExpanderButton(g,
 					groupButtonBounds,
-					appearance,
+					this.appearance,
 					defaultRowHeaderStyle,
 					visualStyle,
 					currentRow.Info.IsExpanded,

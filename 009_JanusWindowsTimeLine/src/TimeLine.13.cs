@@ -126,7 +126,7 @@ namespace Janus.Windows.TimeLine
 			// Nothing is painted when the decorator bounds and the clip rectangle do not overlap.
 			Rectangle tmp = Rectangle.Intersect(decoratorBounds, clipRectangle);
 			if (tmp.Width == 0 || tmp.Height == 0) return;
-			TimeLineFormatStyle style = new TimeLineFormatStyle(timeLineFormatStyle);
+			TimeLineFormatStyle style = new TimeLineFormatStyle(this.timeLineFormatStyle);
 			// An empty style colour falls back to the control's BackColor, so the area is always
 			// filled with some colour.
 			if (style.BackColor.IsEmpty)

@@ -177,7 +177,7 @@ namespace Janus.Windows.TimeLine
 			// hover before a tip is shown.
 			timer.Interval = SystemInformation.DoubleClickTime;
 			timer.Tick += new EventHandler(this.HandleToolTipOnTick);
-			items = new TimeLineItemCollection(this, true);
+			this.items = new TimeLineItemCollection(this, true);
 			layoutItems = new TimeLineItemCollection(this, false);
 			selectedItems = new TimeLineSelectedItemCollection(this);
 			formatConditions = new TimeLineFormatConditionCollection(this);
@@ -216,7 +216,7 @@ namespace Janus.Windows.TimeLine
 			this.upperScaleTiersFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.UpperScale);
 			upperScaleTiersFormatStyle.Key = "UpperScaleStyle";
 			this.timeLineFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.None);
-			timeLineFormatStyle.Key = "TimeScaleDividerStyle";
+			this.timeLineFormatStyle.Key = "TimeScaleDividerStyle";
 			this.workingTimeFormatStyle = new TimeLineFormatStyle(this, PredefinedStyle.None);
 			workingTimeFormatStyle.Key = "ItemDividerStyle";
 			
@@ -270,15 +270,15 @@ namespace Janus.Windows.TimeLine
 		[Category("Data"), Description("Represent the data source that the TimeLine is displaying data for"), RefreshProperties(RefreshProperties.Repaint) , DefaultValue((string)null) , TypeConverter("System.Windows.Forms.Design.DataSourceConverter, System.Design")]
 		public object DataSource
 		{
-			get { return dataSource; }
+			get { return this.dataSource; }
 			set
 			{
 
 			    // The old data is cleaned before connecting the new source. Assigning null also
 			    // clears DataMember.
 			    this.CleanDataSource(value == null);
-				this.SetDataConnection(value, dataMember, false );
-				dataSource = value;
+				this.SetDataConnection(value, this.dataMember, false );
+				this.dataSource = value;
 
 				if (value == null)
 					DataMember = "";
@@ -292,7 +292,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Unlike the DataSource setter, this passes true to force the same source and member
 			// to be read again.
-			this.SetDataConnection(dataSource, dataMember, true);
+			this.SetDataConnection(this.dataSource, this.dataMember, true);
 		}
 		/// <summary>
 		/// Enables the data binding.

@@ -21,11 +21,11 @@ namespace Janus.Windows.TimeLine
         {
             b(dataSource == null);
             // While inInit is set, the pair is only stored. A later call, such as the one from
-            // OnBindingContextChanged, passes dataSource and dataMember back in to bind them.
+            // OnBindingContextChanged, passes this.dataSource and this.dataMember back in to bind them.
             if (inInit)
             {
-                dataSource = dataSource;
-                dataMember = dataMember;
+                this.dataSource = dataSource;
+                this.dataMember = dataMember;
                 return;
             }
             // With no list manager installed, the binding is rebuilt even when the source and
@@ -36,21 +36,21 @@ namespace Janus.Windows.TimeLine
             }
             if (!u())
             {
-                bool dataSourceChanged = dataSource != dataSource;
-                bool dataMemberChanged = !dataMember.Equals(dataMember);
+                bool dataSourceChanged = this.dataSource != dataSource;
+                bool dataMemberChanged = !this.dataMember.Equals(dataMember);
                 if (force || dataSourceChanged || dataMemberChanged)
                 {
                     // The Disposed handler moves from the old source to the new one, so only the
                     // current source can clear the binding through DataSource_Disposed.
-                    if (dataSource is IComponent)
+                    if (this.dataSource is IComponent)
                     {
-                        ((IComponent)dataSource).Disposed -= DataSource_Disposed;
+                        ((IComponent)this.dataSource).Disposed -= DataSource_Disposed;
                     }
-                    dataSource = dataSource;
-                    dataMember = dataMember;
-                    if (dataSource is IComponent)
+                    this.dataSource = dataSource;
+                    this.dataMember = dataMember;
+                    if (this.dataSource is IComponent)
                     {
-                        ((IComponent)dataSource).Disposed += DataSource_Disposed;
+                        ((IComponent)this.dataSource).Disposed += DataSource_Disposed;
                     }
                     CurrencyManager currencyManager = null;
                     // A null or DBNull source, or a missing BindingContext, leaves the manager
@@ -60,18 +60,18 @@ namespace Janus.Windows.TimeLine
                     {
                         currencyManager = (CurrencyManager)BindingContext[dataSource, dataMember.BindingMember];
                     }
-                    if (currencyManager != currencyManager)
+                    if (this.currencyManager != currencyManager)
                     {
-                        currencyManager = currencyManager;
+                        this.currencyManager = currencyManager;
                     }
                     if (dataSourceChanged || dataMemberChanged || force)
                     {
                         // SetListManager rewires events only for a different manager. With the
                         // same manager and force set, x() rebuilds without touching the event
                         // subscriptions.
-                        if (GetListManager() != currencyManager)
+                        if (GetListManager() != this.currencyManager)
                         {
-                            SetListManager(currencyManager);
+                            SetListManager(this.currencyManager);
                         }
                         else if (force)
                         {
@@ -177,7 +177,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         protected override void OnBindingContextChanged(EventArgs e)
         {
-            SetDataBinding(dataSource, dataMember, false);
+            SetDataBinding(this.dataSource, this.dataMember, false);
             base.OnBindingContextChanged(e);
         }
 
@@ -195,11 +195,11 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private bool IsBindingFieldValid(BindingMemberInfo member)
         {
-            if (currencyManager == null)
+            if (this.currencyManager == null)
             {
                 return false;
             }
-            PropertyDescriptorCollection itemProperties = currencyManager.GetItemProperties();
+            PropertyDescriptorCollection itemProperties = this.currencyManager.GetItemProperties();
             int count = itemProperties.Count;
             bool result = false;
             for (int i = 0; i < count; i++)
@@ -213,7 +213,7 @@ namespace Janus.Windows.TimeLine
             return result;
         }
 
-        protected CurrencyManager CurrencyManager => currencyManager;
+        protected CurrencyManager CurrencyManager => this.currencyManager;
 
         [Localizable(true)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -315,7 +315,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void UpdateItemFromLayout(TimeLineItem item, JanusLayoutReader reader)
         {
-            object dataItem = listManager.List[item.rowIndex];
+            object dataItem = this.listManager.List[item.rowIndex];
             if (dataItem is IEditableObject)
             {
                 ((IEditableObject)dataItem).BeginEdit();
@@ -341,73 +341,73 @@ namespace Janus.Windows.TimeLine
             {
                 ((IEditableObject)dataItem).EndEdit();
             }
-            // Without a filter the item is always added to items; with one, it is added only if it
+            // Without a filter the item is always added to this.items; with one, it is added only if it
             // passes.
             if (FilterConditionApplied != null)
             {
                 if (FilterConditionApplied.b(item))
                 {
-                    items.c(item);
+                    this.items.c(item);
                 }
             }
             else
             {
-                items.c(item);
+                this.items.c(item);
             }
         }
 
         /// <summary>
-        /// Must see the same listManager as the matching WireListEvents call. An IBindingList is unhooked
+        /// Must see the same this.listManager as the matching WireListEvents call. An IBindingList is unhooked
         /// from ListChanged, and any other list from CurrencyManager.ItemChanged.
         /// </summary>
         private void UnwireListEvents()
         {
-            if (listManager != null)
+            if (this.listManager != null)
             {
-                if (typeof(IBindingList).IsAssignableFrom(listManager.List.GetType()))
+                if (typeof(IBindingList).IsAssignableFrom(this.listManager.List.GetType()))
                 {
-                    bindingList = (IBindingList)listManager.List;
+                    bindingList = (IBindingList)this.listManager.List;
                     bindingList.ListChanged -= List_ListChanged;
                 }
                 else
                 {
-                    listManager.ItemChanged -= CurrencyManager_ItemChanged;
+                    this.listManager.ItemChanged -= CurrencyManager_ItemChanged;
                 }
             }
         }
 
         private void WireListEvents()
         {
-            if (listManager != null)
+            if (this.listManager != null)
             {
-                if (typeof(IBindingList).IsAssignableFrom(listManager.List.GetType()))
+                if (typeof(IBindingList).IsAssignableFrom(this.listManager.List.GetType()))
                 {
-                    bindingList = (IBindingList)listManager.List;
+                    bindingList = (IBindingList)this.listManager.List;
                     bindingList.ListChanged += List_ListChanged;
                 }
                 else
                 {
-                    listManager.ItemChanged += CurrencyManager_ItemChanged;
+                    this.listManager.ItemChanged += CurrencyManager_ItemChanged;
                 }
             }
         }
 
         internal CurrencyManager GetListManager()
         {
-            return listManager;
+            return this.listManager;
         }
 
         /// <summary>
-        /// Order matters here. Events are unwired from the old manager before listManager changes, because
-        /// UnwireListEvents picks the event by the type of listManager.List. Events are wired only after x()
+        /// Order matters here. Events are unwired from the old manager before this.listManager changes, because
+        /// UnwireListEvents picks the event by the type of this.listManager.List. Events are wired only after x()
         /// runs, so list changes raised during it are not handled.
         /// </summary>
         internal void SetListManager(CurrencyManager listManager)
         {
-            if (listManager != listManager)
+            if (this.listManager != listManager)
             {
                 UnwireListEvents();
-                listManager = listManager;
+                this.listManager = listManager;
                 x();
                 WireListEvents();
             }
@@ -1015,12 +1015,12 @@ namespace Janus.Windows.TimeLine
 
         private void RemoveItemFromDataSource(TimeLineItem item)
         {
-            if (listManager != null)
+            if (this.listManager != null)
             {
                 // While handleItemDeleted is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
                 // The row is removed here instead, looked up by the list index held in ajl.
                 handleItemDeleted = false;
-                listManager.RemoveAt(item.rowIndex);
+                this.listManager.RemoveAt(item.rowIndex);
                 if (rowCache != null)
                 {
                     RowNode row = rowCache.FindByChildIndex(item.rowIndex);
@@ -1031,7 +1031,7 @@ namespace Janus.Windows.TimeLine
                         groupBuilder.RefreshIndex();
                     }
                 }
-                listManager.EndCurrentEdit();
+                this.listManager.EndCurrentEdit();
             }
             // Restored even when no list manager is set, so deletions made in the list are handled
             // again.
@@ -1040,7 +1040,7 @@ namespace Janus.Windows.TimeLine
 
         private void AddItemToDataSource(TimeLineItem item)
         {
-            if (listManager != null)
+            if (this.listManager != null)
             {
                 // While handleItemAdded is false, List_ListChanged ignores the ItemAdded raised by AddNew or
                 // list.Add, so the add does not produce a second TimeLineItem. The row, if any, is
@@ -1061,8 +1061,8 @@ namespace Janus.Windows.TimeLine
                 {
                     try
                     {
-                        listManager.AddNew();
-                        newObject = listManager.Current;
+                        this.listManager.AddNew();
+                        newObject = this.listManager.Current;
                     }
                     catch (Exception ex)
                     {
@@ -1075,19 +1075,19 @@ namespace Janus.Windows.TimeLine
                 }
                 DateTime startTime = item.StartTime;
                 DateTime endTime = item.EndTime;
-                a(newObject, z(), startTime, listManager.Position);
-                a(newObject, A(), endTime, listManager.Position);
-                a(newObject, B(), item.Text, listManager.Position);
-                listManager.EndCurrentEdit();
+                a(newObject, z(), startTime, this.listManager.Position);
+                a(newObject, A(), endTime, this.listManager.Position);
+                a(newObject, B(), item.Text, this.listManager.Position);
+                this.listManager.EndCurrentEdit();
                 // A supplied object is added to the list with the list events unwired and binding
                 // suspended, so neither ListChanged nor ItemChanged is handled for it.
                 if (isCustomObject)
                 {
-                    IList list = listManager.List;
+                    IList list = this.listManager.List;
                     UnwireListEvents();
-                    listManager.SuspendBinding();
+                    this.listManager.SuspendBinding();
                     list.Add(newObject);
-                    listManager.ResumeBinding();
+                    this.listManager.ResumeBinding();
                     WireListEvents();
                 }
                 // The row is shown only when no filter is applied or the item passes it.
@@ -1106,7 +1106,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void RefreshItemRow(TimeLineItem item)
         {
-            if (listManager != null)
+            if (this.listManager != null)
             {
                 handleItemChanged = false;
                 if (rowCache != null)
@@ -1132,8 +1132,8 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// Refreshes the row at a list index, then tests the filter again. An item that now fails
-        /// is dropped from items; one that now passes and is missing is added to items with a new row.
-        /// Without a filter, items is not touched.
+        /// is dropped from this.items; one that now passes and is missing is added to this.items with a new row.
+        /// Without a filter, this.items is not touched.
         /// </summary>
         private void RefreshRow(int index)
         {
@@ -1164,16 +1164,16 @@ namespace Janus.Windows.TimeLine
                 {
                     if (!FilterConditionApplied.b(timeLineItem))
                     {
-                        if (items.Contains(timeLineItem))
+                        if (this.items.Contains(timeLineItem))
                         {
-                            items.d(timeLineItem);
+                            this.items.d(timeLineItem);
                             Q();
                             K();
                         }
                     }
-                    else if (!items.Contains(timeLineItem))
+                    else if (!this.items.Contains(timeLineItem))
                     {
-                        items.c(timeLineItem);
+                        this.items.c(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
@@ -1215,7 +1215,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                items.a();
+                this.items.a();
                 layoutItems.a();
                 x();
             }
@@ -1267,7 +1267,7 @@ namespace Janus.Windows.TimeLine
                     }
                     if (handleItemAdded)
                     {
-                        object value = listManager.List[e.NewIndex];
+                        object value = this.listManager.List[e.NewIndex];
                         // A DataRowView still pending from AddNew is not turned into an item.
                         if (value is DataRowView && ((DataRowView)value).IsNew)
                         {
@@ -1276,14 +1276,14 @@ namespace Janus.Windows.TimeLine
                         TimeLineItem timeLineItem = new TimeLineItem();
                         layoutItems.a(timeLineItem, e.NewIndex);
                         // ItemRead is raised before the filter test. Handlers therefore see every
-                        // item that is read, including those the filter then keeps out of items and
+                        // item that is read, including those the filter then keeps out of this.items and
                         // out of the rows.
                         OnItemRead(new ItemEventArgs(timeLineItem));
                         if (FilterConditionApplied != null && !FilterConditionApplied.b(timeLineItem))
                         {
                             break;
                         }
-                        items.c(timeLineItem);
+                        this.items.c(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
@@ -1315,7 +1315,7 @@ namespace Janus.Windows.TimeLine
                                     groupBuilder.RefreshIndex();
                                 }
                             }
-                            items.d(deletedItem);
+                            this.items.d(deletedItem);
                             layoutItems.a(e.NewIndex);
                             // An index of -1 leaves the removed item with no list position. ajl is
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
@@ -1333,7 +1333,7 @@ namespace Janus.Windows.TimeLine
                 // A reset clears both item collections and rebuilds them from the list.
                 case ListChangedType.Reset:
                     layoutItems.a();
-                    items.a();
+                    this.items.a();
                     x();
                     Q();
                     break;

@@ -69,7 +69,7 @@ namespace Janus.Windows.TimeLine
             this.hotRow = null;
             this.groupBuilder = new RowNode(this, RowType.SourceRow, null, true);
             RowNode _parentRow = null;
-            foreach (TimeLineItem item in items)
+            foreach (TimeLineItem item in this.items)
             {
                 _parentRow = new RowNode(this.groupBuilder, RowType.Record, item, false);
                 // One cached value per group, stored at the group's _index. The array length
@@ -110,7 +110,7 @@ namespace Janus.Windows.TimeLine
 
             // The cached values are needed only while the rows are built. Outside FillData they
             // are null.
-            foreach (TimeLineItem item in items)
+            foreach (TimeLineItem item in this.items)
             {
                 item.CachedFieldValues = null;
             }
@@ -395,17 +395,17 @@ namespace Janus.Windows.TimeLine
 
             // The hot row defaults to the first listed row. It is pulled back to the last row when
             // the list has shrunk below its index. Both branches need at least one listed row.
-            if (hotRow == null)
+            if (this.hotRow == null)
             {
-                hotRow = (RowInfo)indexedGroupRows[0];
+                this.hotRow = (RowInfo)indexedGroupRows[0];
             }
-            else if (hotRow.DisplayedIndex > indexedGroupRows.Count - 1)
+            else if (this.hotRow.DisplayedIndex > indexedGroupRows.Count - 1)
             {
-                hotRow = (RowInfo)indexedGroupRows[indexedGroupRows.Count - 1];
+                this.hotRow = (RowInfo)indexedGroupRows[indexedGroupRows.Count - 1];
             }
 
             // Adjust Scroll
-            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), hotRow.DisplayedIndex);
+            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.DisplayedIndex);
 
             // Rows per page is the client height below the top area divided by RowHeight - 1,
             // rounded down, so a partly visible row does not count. Example: height 400, top 40,
@@ -650,12 +650,12 @@ namespace Janus.Windows.TimeLine
                 {
                     if (FilterConditionApplied.IsValid(item))
                     {
-                        items.BindingAddNew(item);
+                        this.items.BindingAddNew(item);
                     }
                 }
                 else
                 {
-                    items.BindingAddNew(item);
+                    this.items.BindingAddNew(item);
                 }
             }
         }

@@ -211,7 +211,7 @@ namespace Janus.Windows.TimeLine
 			switch (editType)
 			{
 				case EditType.Add:
-					// Only adds coming from items are checked against FilterConditionApplied and
+					// Only adds coming from this.items are checked against FilterConditionApplied and
 					// passed to layoutItems. Adds from other sources go straight to f.
 					if (obj == this.items)
 					{

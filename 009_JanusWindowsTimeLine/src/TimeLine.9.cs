@@ -360,25 +360,25 @@ namespace Janus.Windows.TimeLine
 		#region M & P
 		private RowInfo HotRow
 		{ 
-			get { return hotRow; } 
+			get { return this.hotRow; } 
 			set 
 			{ 
-				if (hotRow != value)
+				if (this.hotRow != value)
 				{
-					if (hotRow != null)
+					if (this.hotRow != null)
                     {
-						hotRow.RowIsHot = false;
+						this.hotRow.RowIsHot = false;
                         // Only the expand box is repainted, and only when themed group rows are
                         // drawn.
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(hotRow.ExpandFishbowl);
+                            this.Invalidate(this.hotRow.ExpandFishbowl);
                     }
-					hotRow = value;
-					if (hotRow != null)
+					this.hotRow = value;
+					if (this.hotRow != null)
                     {
-						hotRow.RowIsHot = true;
+						this.hotRow.RowIsHot = true;
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(hotRow.ExpandFishbowl);
+                            this.Invalidate(this.hotRow.ExpandFishbowl);
                     }
 				}
 			} 
@@ -902,7 +902,7 @@ namespace Janus.Windows.TimeLine
 				double cumulativeWidth = Duration(MinDate, date);
 				cumulativeWidth -= draggedItem.DragPosition;
 				int level = -1;
-				RowInfo row = GetRowAt(pt);
+				RowInfo row = GetAreaAt(pt);
 				bool canChangeGroup = CheckCanDoDataEntry(dGroupRow);
 				if (canChangeGroup && row != null && row.RowType == RowType.Record)
 				{
@@ -1144,7 +1144,7 @@ namespace Janus.Windows.TimeLine
 			
 			if (overitem == null)
 			{
-				RowInfo hotRow = GetRowAt(e.X,e.Y);
+				RowInfo hotRow = GetAreaAt(e.X,e.Y);
 				if (hotRow != null && (hotRow.RowType == RowType.Group || hotRow.GroupRow != null))
 				{
 					if (hotRow.ExpandFishbowl.Contains(e.X,e.Y))

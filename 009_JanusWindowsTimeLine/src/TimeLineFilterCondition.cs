@@ -490,20 +490,20 @@ namespace Janus.Windows.TimeLine
                 return (this.IsComposite || !this.negation);
             }
 
-            object leftObject = this.TimeLine.GetValue(item, this.field);
+            object leftObject = this.TimeLine.GetItemFieldValue(item, this.field);
             
             object rightObject1 = this.value1;
                 
             if (this.valueField1 != null)
             {
-                rightObject1 = this.TimeLine.GetValue(item, this.valueField1);
+                rightObject1 = this.TimeLine.GetItemFieldValue(item, this.valueField1);
             }
             
             object rightObject2 = this.value2;
             
             if (this.valueField2 != null)
             {
-                rightObject2 = this.TimeLine.GetValue(item, this.valueField2);
+                rightObject2 = this.TimeLine.GetItemFieldValue(item, this.valueField2);
             }
 
             switch (this.conditionOperator)

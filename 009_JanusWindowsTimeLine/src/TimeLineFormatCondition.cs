@@ -523,7 +523,7 @@ namespace Janus.Windows.TimeLine
             // The values are converted to the runtime type of the item value and the result is
             // stored back into this condition. Conversions that fail are ignored and leave the
             // value as it was, so a later comparison may see mixed types.
-            object itemValue = this.TimeLine.GetValue(item, this.Field);
+            object itemValue = this.TimeLine.GetItemFieldValue(item, this.Field);
             if (!Utilities.IsNull(this.innerConditionValue1) && !Utilities.IsNull(itemValue))
             {
                 try

@@ -427,11 +427,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumConverter.Convert(this.GroupFormatMode);
+				return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.GroupFormatMode);
 			}
 			set
 			{
-				this.GroupFormatMode = EnumConverter.Convert(value);
+				this.GroupFormatMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
 			}
 		}
 		string IJanusGroup.FormatString
@@ -449,11 +449,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumConverter.Convert(this.GroupInterval);
+				return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.GroupInterval);
 			}
 			set
 			{
-				this.GroupInterval = EnumConverter.Convert(value);
+				this.GroupInterval = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
 			}
 		}
 		IJanusFieldOwner IJanusGroup.Owner
@@ -467,11 +467,11 @@ namespace Janus.Windows.TimeLine
 		{
 			get
 			{
-				return EnumConverter.Convert(this.SortOrder);
+				return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.SortOrder);
 			}
 			set
 			{
-				this.SortOrder = EnumConverter.Convert(value);
+				this.SortOrder = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
 			}
 		}
 		bool IJanusGroup.Supports(JanusGroupInterval groupInterval)

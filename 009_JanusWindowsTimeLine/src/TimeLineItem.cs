@@ -71,7 +71,7 @@ namespace Janus.Windows.TimeLine
                     if (f.DataMemberMapping == DataMemberMapping.Custom)
                     {
                         // Null values are skipped, so a null custom field is not written at all.
-                        object v = this.TimeLine.GetValue(this, f);
+                        object v = this.TimeLine.GetItemFieldValue(this, f);
                         if (v != null)
                             info.AddValue("CustomField" + cnt.ToString(), v);
                     }
@@ -311,7 +311,7 @@ namespace Janus.Windows.TimeLine
         public void SetValue(TimeLineField field, object value)
         {
             if (this.TimeLine != null)
-                this.TimeLine.SetValue(this, field, value);
+                this.TimeLine.SetItemFieldValue(this, field, value);
         }
 
         /// <summary>
@@ -366,7 +366,7 @@ namespace Janus.Windows.TimeLine
         public void SetValue(string fieldKey, object value)
         {
             if (this.TimeLine != null)
-                this.TimeLine.SetValue(this, fieldKey, value);
+                this.TimeLine.SetItemFieldValue(this, fieldKey, value);
         }
 
         ItemType ITimeLineObject.ItemType
@@ -403,7 +403,7 @@ namespace Janus.Windows.TimeLine
         public void SetValue(int fieldIndex, object value)
         {
             if (this.TimeLine != null)
-                this.TimeLine.SetValue(this, fieldIndex, value);
+                this.TimeLine.SetItemFieldValue(this, fieldIndex, value);
         }
 
         internal object GetGroupFieldValue(int fieldIndex)
@@ -584,7 +584,7 @@ namespace Janus.Windows.TimeLine
         public object GetValue(TimeLineField field)
         {
             if (this.TimeLine != null)
-                return this.TimeLine.GetValue(this, field);
+                return this.TimeLine.GetItemFieldValue(this, field);
             return null;
         }
 
@@ -595,7 +595,7 @@ namespace Janus.Windows.TimeLine
         public object GetValue(string fieldKey)
         {
             if (this.TimeLine != null)
-                return this.TimeLine.GetValue(this, fieldKey);
+                return this.TimeLine.GetItemFieldValue(this, fieldKey);
             return null;
         }
 
@@ -606,7 +606,7 @@ namespace Janus.Windows.TimeLine
         public object GetValue(int fieldIndex)
         {
             if (this.TimeLine != null)
-                return this.TimeLine.GetValue(this, fieldIndex);
+                return this.TimeLine.GetItemFieldValue(this, fieldIndex);
             return null;
         }
 
@@ -719,7 +719,7 @@ namespace Janus.Windows.TimeLine
                 // cached field on every read.
                 if (this.TimeLine != null && this.TimeLine.StartTimeMember != "")
                 {
-                    DateTime dt = this.TimeLine.GetStartTime(this);
+                    DateTime dt = this.TimeLine.GetStartTimeValue(this);
                     if (dt != DateTime.MinValue)
                         this.startTime = dt;
                 }
@@ -752,7 +752,7 @@ namespace Janus.Windows.TimeLine
 
                     if (this.TimeLine != null)
                     {
-                        this.TimeLine.SetValue(this, this.TimeLine.StartTimeField, value);
+                        this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetStartTimeMember(), value);
                         this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.StartTime);
@@ -781,7 +781,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (this.TimeLine != null && this.TimeLine.EndTimeMember != "")
                 {
-                    DateTime dt = this.TimeLine.GetEndTime(this);
+                    DateTime dt = this.TimeLine.GetEndTimeValue(this);
                     if (dt != DateTime.MinValue)
                         this.endTime = dt;
                 }
@@ -808,7 +808,7 @@ namespace Janus.Windows.TimeLine
                     
                     if (this.TimeLine != null)
                     {
-                        this.TimeLine.SetValue(this, this.TimeLine.EndTimeField, value);
+                        this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetEndTimeMember(), value);
                         this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.EndTime);
@@ -825,7 +825,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (this.TimeLine != null && this.TimeLine.TextMember != "")
                 {
-                    string text = this.TimeLine.GetText(this);
+                    string text = this.TimeLine.GetTextValue(this);
                     // An empty bound text does not overwrite the cached text.
                     if (text != String.Empty)
                         this.text = text;
@@ -844,7 +844,7 @@ namespace Janus.Windows.TimeLine
                     this.text = value;
                     if (this.TimeLine != null)
                     {
-                        this.TimeLine.SetValue(this, this.TimeLine.TextField, value);
+                        this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetTextMember(), value);
                         this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.Text);
@@ -984,12 +984,12 @@ namespace Janus.Windows.TimeLine
                             
             this.startTime = startTime;
             if (this.TimeLine != null)
-                this.TimeLine.SetValue(this, this.TimeLine.StartTimeField, startTime);
+                this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetStartTimeMember(), startTime);
 
             this.endTime = endTime;
             if (this.TimeLine != null)
             {             
-                this.TimeLine.SetValue(this, this.TimeLine.EndTimeField, endTime);
+                this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetEndTimeMember(), endTime);
                 this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
             }
     
