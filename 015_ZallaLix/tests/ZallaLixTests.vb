@@ -67,4 +67,21 @@ Public Class StandInTests
         Assert.Equal("12 Harbor Street", back.PropertyFileAsName)
         Assert.Equal(2.5, Val(back.PropertyNumberBaths))
     End Sub
+
+    <Fact>
+    Public Sub ContactIsWrittenAndReadBack()
+        Dim da As New SYSATRAAddressBook("TalneVio LLC", "TalneVio")
+        Dim contact As New clsAddressBookIndividual
+        contact.FirstName = "Ann"
+        contact.LastName = "Lee"
+        contact.FileAs = "Lee, Ann"
+        contact.MainLocation.City = "Springfield"
+        Dim uc As Integer = da.SaveContactInfo("admin", contact)
+
+        Dim back As clsAddressBookIndividual = CType(da.GetContactInfo(uc), clsAddressBookIndividual)
+        Assert.Equal("Lee, Ann", back.FileAs)
+        Assert.Equal("Ann", back.FirstName)
+        Assert.Equal("Springfield", back.MainLocation.City)
+        Assert.Equal("admin", back.OwnerID)
+    End Sub
 End Class
