@@ -90,7 +90,7 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return currentItem;
+                return focusedItem;
             }
             set
             {
@@ -100,7 +100,7 @@ namespace Janus.Windows.TimeLine
                     // clears the selection.
                     if (!items.Contains(value))
                     {
-                        throw new System.ArgumentException("currentItem cannot be a column at this collection.");
+                        throw new System.ArgumentException("focusedItem cannot be a column at this collection.");
                     }
                 }
 
@@ -108,7 +108,7 @@ namespace Janus.Windows.TimeLine
                 // the value is null.
                 this.SetFocusZone(FocusZone.Items);
                 visibleEditorItem = null;
-                currentItem = value;
+                focusedItem = value;
                 if (value != null)
                 {
                     this.EnsureVisible(value);
@@ -119,7 +119,7 @@ namespace Janus.Windows.TimeLine
                 base.Update();
                 if (value != null)
                 {
-                    visibleEditorItem = HitTest((int)currentItem.ItemRect.Location.X, (int)currentItem.ItemRect.Location.Y);
+                    visibleEditorItem = HitTest((int)focusedItem.ItemRect.Location.X, (int)focusedItem.ItemRect.Location.Y);
                 }
             }
         }
@@ -172,9 +172,9 @@ namespace Janus.Windows.TimeLine
                         currentLayout.ParentTimeLine = this;
                     }
 
-                    // While initializing, only the reference is swapped; the control state is not
+                    // While inInit, only the reference is swapped; the control state is not
                     // reloaded from the layout.
-                    if (initializing)
+                    if (inInit)
                         return;
 
                     UpdateLayout();
@@ -207,7 +207,7 @@ namespace Janus.Windows.TimeLine
                 // The data source and data member come from the layout being applied, not from the
                 // control's current binding.
                 this.SetDataSource(currentLayout.DataSource, new BindingMemberInfo(currentLayout.DataMember), true);
-                if (!initializing)
+                if (!inInit)
                     OnLayoutLoad(EventArgs.Empty);
             }
 
@@ -408,8 +408,8 @@ namespace Janus.Windows.TimeLine
                     (currentLayout.SerializationMode & PersistenceMode.InternalImageList) == 0)
                     return true;
             }
-            if (this.rootSchema.WorkingHoursRange.Count > 0 ||
-                this.rootSchema.Exceptions.Count > 0)
+            if (this.workingHoursSchema.WorkingHoursRange.Count > 0 ||
+                this.workingHoursSchema.Exceptions.Count > 0)
             {
                 if (currentLayout == null ||
                     (currentLayout.SerializationMode & PersistenceMode.WorkingHourSchema) == 0)

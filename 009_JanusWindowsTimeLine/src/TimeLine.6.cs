@@ -83,7 +83,7 @@ namespace Janus.Windows.TimeLine
                 }
                 this.groupBuilder.Children.Add(_parentRow);
             }
-            _g = groupBuilder.Children;
+            rowCache = groupBuilder.Children;
             if (tierRenderer != null)
             {
                 tierRenderer.Clear();
@@ -95,13 +95,13 @@ namespace Janus.Windows.TimeLine
             // Sorting runs after all record rows are added and before formatting, which walks
             // ChildRows in their final order.
             groupBuilder.Children.AddSortRows();
-            this._sourceGroupRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
+            this.rootRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
             Graphics g1 = this.CreateGraphics();
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
             // is in place when FormatDataRows runs.
             this.InitializeValueLists();
-            this.FormatDataRows(g1, groupBuilder.Children, _sourceGroupRow);
+            this.FormatDataRows(g1, groupBuilder.Children, rootRow);
             g1.Dispose();
             g1 = null;
             // Needs tierRenderer, which the steps above fill.
@@ -146,14 +146,14 @@ namespace Janus.Windows.TimeLine
             this.FieldsFontSize.Reset();
             this.ArrowsColor.Reset();
             BackgroundImage = null;
-            _backgroundImageDrawMode = BackgroundImageDrawMode.Stretch;
+            backgroundImageDrawMode = BackgroundImageDrawMode.Stretch;
             this.BorderStyle = Janus.Windows.TimeLine.BorderStyle.SunkenLight3D;
             this._alphaLevel = 255;
             this._alphaMode = AlphaMode.Opaque;
             this._selectionAlphaMode = AlphaMode.Empty;
             this._selectionGradientPower = 0.0f;
             this._selectionForeAlphaMode = AlphaMode.Empty;
-            this._itemsImageIndex = -1;
+            this.itemImageIndex = -1;
             this._topTierScaleHeight = 20;
             this._topTierScaleAppearance = Appearance.Light3D;
             this._topTierScaleLineStyle = ItemsLineStyle.None;
@@ -183,8 +183,8 @@ namespace Janus.Windows.TimeLine
             this.storedFilters = new TimeLineStoredFilterCollection(this);
             this.groups = new TimeLineGroupCollection(this);
             this.filterCondition = null;
-            this.storedGroupsHeadersTotalCollection = new TimeLineGroupHeaderTotalCollection(this);
-            this._itemsVisible = new TimeLineItemCollection(this, false);
+            this.groupHeaderTotals = new TimeLineGroupHeaderTotalCollection(this);
+            this.layoutItems = new TimeLineItemCollection(this, false);
             this.items = new TimeLineItemCollection(this, true);
             this.fields = new TimeLineFieldCollection(this);
 
@@ -235,8 +235,8 @@ namespace Janus.Windows.TimeLine
         [Category("TimeLine Items"), DefaultValue(ItemToolTip.UseToolTipText), Description("Specifies what will be the text for the tooltip of the items")]
         public ItemToolTip ItemToolTip
         {
-            get { return _itemsGroupsPrefix; }
-            set { _itemsGroupsPrefix = value; }
+            get { return itemsGroupsPrefix; }
+            set { itemsGroupsPrefix = value; }
         }
 
         #endregion
@@ -471,7 +471,7 @@ namespace Janus.Windows.TimeLine
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
         public TimeLineGroupHeaderTotalCollection GroupHeaderTotals
         {
-            get { return this.storedGroupsHeadersTotalCollection; }
+            get { return this.groupHeaderTotals; }
         }
         /// <summary>
         /// The currency manager is cleared together with the table so the control no longer reads
@@ -495,7 +495,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void InitSource()
         {
-            this._itemsVisible.AddInitList();
+            this.layoutItems.AddInitList();
             this.items.AddInitList();
 
             // When unbound, the binding is cleared and nothing is read.
@@ -507,13 +507,13 @@ namespace Janus.Windows.TimeLine
             try
             {
                 // With a currency manager but no DataSource, no items are read and Apply filters
-                // whatever _itemsVisible holds.
+                // whatever layoutItems holds.
                 if (this.DataSource != null)
                 {
                     for (int i = 0; i < this.currencyManager.Count; i++)
                     {
                         TimeLineItem item = new TimeLineItem();
-                        this._itemsVisible.BindingAddNew(item);
+                        this.layoutItems.BindingAddNew(item);
                         ItemEventArgs e = new ItemEventArgs(item);
                         OnItemRead(e);
                     }
@@ -644,7 +644,7 @@ namespace Janus.Windows.TimeLine
         internal void Apply()
         {
             this.items.AddInitList();
-            foreach (TimeLineItem item in _itemsVisible)
+            foreach (TimeLineItem item in layoutItems)
             {
                 if (FilterConditionApplied != null)
                 {
@@ -686,7 +686,7 @@ namespace Janus.Windows.TimeLine
             {
                 return "$$$StartDateTime";
             }
-            return this.startTimeField;
+            return this.startTimeMemberName;
         }
 
         /// <summary>
@@ -698,7 +698,7 @@ namespace Janus.Windows.TimeLine
             {
                 return "$$$EndDateTime";
             }
-            return this.endTimeField;
+            return this.endTimeMemberName;
         }
 
         /// <summary>
@@ -710,7 +710,7 @@ namespace Janus.Windows.TimeLine
             {
                 return "$$$TimeLineItemsText";
             }
-            return this.textField;
+            return this.textMemberName;
         }
 
         /// <summary>
@@ -738,13 +738,13 @@ namespace Janus.Windows.TimeLine
                             this.DataMember = info.BindingPath;
                         }
                         // The member is stored only when a currency manager exists and the value
-                        // is non-empty. Otherwise startTimeField is re-read from the member
+                        // is non-empty. Otherwise startTimeMemberName is re-read from the member
                         // already held.
                         if (this.currencyManager != null && (!string.Empty.Equals(value)))
                         {
                             this.startTimeMember = info;
                         }
-                        this.startTimeField = this.startTimeMember.BindingField;
+                        this.startTimeMemberName = this.startTimeMember.BindingField;
                         // Re-reading the items applies the new mapping. While the data source is
                         // changing, only the member is recorded and the reload waits.
                         this.InitSource();
@@ -752,7 +752,7 @@ namespace Janus.Windows.TimeLine
                     else
                     {
                         this.startTimeMember = info;
-                        this.startTimeField = this.startTimeMember.BindingField;
+                        this.startTimeMemberName = this.startTimeMember.BindingField;
                     }
                 }
             }
@@ -784,13 +784,13 @@ namespace Janus.Windows.TimeLine
                             this.DataMember = info.BindingPath;
                         }
                         this.endTimeMember = info;
-                        this.endTimeField = this.endTimeMember.BindingField;
+                        this.endTimeMemberName = this.endTimeMember.BindingField;
                         this.InitSource();
                     }
                     else
                     {
                         this.endTimeMember = info;
-                        this.endTimeField = this.endTimeMember.BindingField;
+                        this.endTimeMemberName = this.endTimeMember.BindingField;
                     }
                 }
             }
@@ -822,13 +822,13 @@ namespace Janus.Windows.TimeLine
                             this.DataMember = info.BindingPath;
                         }
                         this.textMember = info;
-                        this.textField = this.textMember.BindingField;
+                        this.textMemberName = this.textMember.BindingField;
                         this.InitSource();
                     }
                     else
                     {
                         this.textMember = info;
-                        this.textField = this.textMember.BindingField;
+                        this.textMemberName = this.textMember.BindingField;
                     }
                 }
             }
@@ -1304,12 +1304,12 @@ namespace Janus.Windows.TimeLine
         [Category("TimeLine Items"), Description("Specifies the default image list index value of the image displayed in the items."), DefaultValue(-1)]
         public int DefaultItemsImageIndex
         {
-            get { return this._itemsImageIndex; }
+            get { return this.itemImageIndex; }
             set
             {
-                if (this._itemsImageIndex != value)
+                if (this.itemImageIndex != value)
                 {
-                    _itemsImageIndex = value;
+                    itemImageIndex = value;
                     base.Invalidate();
                 }
             }
@@ -1319,7 +1319,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal TimeLineField GetItemsImageField()
         {
-            return this._itemsImageField;
+            return this.itemsImageField;
         }
         /// <summary>
         /// Sets the field whose value is used as the ImageIndex for each item.
@@ -1328,11 +1328,11 @@ namespace Janus.Windows.TimeLine
         {
             // The previous field's ItemsImage flag is cleared, so it stops acting as the image
             // field. Null removes the image field.
-            if (_itemsImageField != field)
+            if (itemsImageField != field)
             {
-                if (this._itemsImageField != null)
-                    this._itemsImageField.ItemsImage = false;
-                _itemsImageField = field;
+                if (this.itemsImageField != null)
+                    this.itemsImageField.ItemsImage = false;
+                itemsImageField = field;
                 base.Invalidate();
             }
         }

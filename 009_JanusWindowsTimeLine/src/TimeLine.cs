@@ -261,6 +261,18 @@ namespace Janus.Windows.TimeLine
         private string weekText;
         private int intervalSize;
         private bool acceptsTab;
+        private BindingMemberInfo toolTipMember;
+        private bool changingDataSource;
+        private System.Data.DataTable internalDataTable;
+        private string itemsImageField = string.Empty;
+        private string itemsGroupsPrefix = string.Empty;
+        private bool needToFillData;
+        private bool needToInitialize;
+        private bool tempSerializing;
+        private bool tempDeSerializing;
+        private bool tempLoad;
+        private bool ownsFields;
+        private int visibleMinColumnWidth;
         private int horizontalScrollValue = -1;
         private float tempHTierWidth;
         private TimeLineItem timerItem;
