@@ -7,27 +7,27 @@ namespace Janus.Windows.Schedule
 	/// Per-day display item: date, bounds, caption, colours and the hour ranges and owner used for
 	/// that day.
 	/// </summary>
-	internal class JNSAA
+	internal partial class DayColumn
 	{ 
 		
-		internal  JNSAA(DateTime date)
+		internal  DayColumn(DateTime date)
 		{
 			solteza_Date = date;
 		}
 		
-		internal  JNSAA(DateTime date, ScheduleAppointmentOwner user)
+		internal  DayColumn(DateTime date, ScheduleAppointmentOwner user)
 		{
 			solteza_Date = date;
 			solteza_user = user;
 		}
-		internal  JNSAA(DateTime date, Rectangle bounds, String caption)
+		internal  DayColumn(DateTime date, Rectangle bounds, String caption)
 		{
 			solteza_Date = date;
 			solteza_vBounds=bounds;
 			solteza_capt=caption;
 		}
 
-		internal  JNSAA(DateTime date, Rectangle bounds)
+		internal  DayColumn(DateTime date, Rectangle bounds)
 		{
 			solteza_Date = date;
 			solteza_vBounds=bounds;

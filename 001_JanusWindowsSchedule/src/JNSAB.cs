@@ -6,15 +6,15 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// List of day items; _Insert can keep it ordered by date when called on an ordered list.
 	/// </summary>
-	internal class JNSAB : ICollection
+	internal class DayColumnCollection : ICollection
 	{
 		private ArrayList list ;
-		internal JNSAB()
+		internal DayColumnCollection()
 		{
 			this.list = new ArrayList() ;
 		}
 		
-		public void Add(JNSAA time)
+		public void Add(DayColumn time)
 		{
 			// The item's width is overwritten with its position in the list when it is added.
 			time._Width = list.Count ;
@@ -43,17 +43,17 @@ namespace Janus.Windows.Schedule
 
 		public bool IsSynchronized { get { return this.list.IsSynchronized ; }}
 
-		public JNSAA this[int i] { 
+		public DayColumn this[int i] { 
 			get 
 			{
-				return (JNSAA) list[i] ;
+				return (DayColumn) list[i] ;
 			}
 		}
 
-		public JNSAA this[DateTime date] { 
+		public DayColumn this[DateTime date] { 
 			get { 
 				
-				foreach (JNSAA time in list)
+				foreach (DayColumn time in list)
 				{
 					// Compares against the date part of the argument, so stored items are expected
 					// to carry no time part.
@@ -68,14 +68,14 @@ namespace Janus.Windows.Schedule
 		/// at the insertion point and that index is returned; when one is found it is inserted
 		/// before the match and -1 is returned. The midL argument is always recomputed.
 		/// </summary>
-		internal int _Insert(JNSAA ti, int startL, int endL, int midL) {
+		internal int _Insert(DayColumn ti, int startL, int endL, int midL) {
 			if (startL > endL) {
 				this.list.Insert(startL, ti) ;
 				return startL ;
 			}
 		
 			midL = (endL + startL) / 2 ;
-			JNSAA midT = (JNSAA) this.list[midL] ;
+			DayColumn midT = (DayColumn) this.list[midL] ;
 		
 			int compare = midT._solteza_Date.CompareTo(ti._solteza_Date) ;
 			if (compare == 0) 

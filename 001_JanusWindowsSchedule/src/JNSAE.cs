@@ -16,7 +16,7 @@ namespace Janus.Windows.Schedule
         internal int headerColumns = 0;
         private Rectangle leftHeaderNavigator = System.Drawing.Rectangle.Empty;
         private Rectangle rightHeaderNavigator = System.Drawing.Rectangle.Empty;
-        internal JNSAB headerPainter = new JNSAB();
+        internal DayColumnCollection headerPainter = new DayColumnCollection();
         private Timer timer;
         internal int rowHeight;
         private JNSAF prevAppDrawer = null;

@@ -455,11 +455,11 @@ namespace Janus.Windows.Schedule
 						// area and the next two.
 						while (temp < app.EndTime)
 						{
-							if (index < acj.Count - 1)
+							if (index < dayColumns.Count - 1)
 							{
 								index++;
 								temp = temp.AddDays(1);
-								acj.a(index).a(true);
+								dayColumns.a(index).a(true);
 							}
 							else
 								break;

@@ -750,7 +750,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private DateTime GetAllDayDateAt(Point point)
 		{
-			foreach (DateShowingArea sda in this.acj)
+			foreach (DateShowingArea sda in this.dayColumns)
 			{
 				if (sda.rz.Contains(point) && sda.b())
 				{
@@ -990,7 +990,7 @@ namespace Janus.Windows.Schedule
 								isNeedToScroll = true;
 							}
 						}
-						else if (this.DayColumns > 0 && this.agx < this.acj.Count)
+						else if (this.DayColumns > 0 && this.agx < this.dayColumns.Count)
 						{
 							if (positionToCheck.X - this.rowHeight <= this.dayAreaLeft)
 							{
@@ -1094,8 +1094,8 @@ namespace Janus.Windows.Schedule
 					// cursor's distance, capped at acj.Count. For example, 600 pixels with the
 					// cursor 150 in gives 4 columns spaced 150 apart.
 					int numberofcol = widthspace / i;
-					if (numberofcol > this.acj.Count)
-						numberofcol = this.acj.Count;
+					if (numberofcol > this.dayColumns.Count)
+						numberofcol = this.dayColumns.Count;
 					DrawColumnGuides(widthspace / numberofcol);
 				}
 				else

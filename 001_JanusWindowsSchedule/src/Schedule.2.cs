@@ -975,7 +975,7 @@ namespace Janus.Windows.Schedule
 				BoundingArea.Y += headerHeight;
 				BoundingArea.Height -= headerHeight;
 
-				foreach (DayColumn owner in acj)
+				foreach (DayColumn owner in dayColumns)
 				{
 					slotColumns = new ArrayList();
 					zl = new ScheduleAppointment[renderDuration];
@@ -1151,7 +1151,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void DrawHiddenAppointmentMode()
 		{
-			foreach (DayColumn owner in acj)
+			foreach (DayColumn owner in dayColumns)
 			{
 				// Each day with hidden appointments gets an arrow at the bottom right of its
 				// canvas.
@@ -1198,7 +1198,7 @@ namespace Janus.Windows.Schedule
 
 			bool HeaderDay = false;
 			bool HasContinuedCell = false;
-			foreach (DayColumn day in this.acj)
+			foreach (DayColumn day in this.dayColumns)
 			{
 				if (day.Owners.Contains(appointment.Owner) == false)
 				{

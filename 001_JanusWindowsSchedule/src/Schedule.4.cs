@@ -617,7 +617,7 @@ namespace Janus.Windows.Schedule
                                 if (dayColumn != null &&  dayColumn.GetIndex() > 0)
                                 {
                                     int dayPartitionIndex = dayColumn.GetIndex() - 1;
-                                    DayColumn targetColumn = this.acj.GetItemByScaleIndex(dayPartitionIndex);
+                                    DayColumn targetColumn = this.dayColumns[dayPartitionIndex];
                                     if (targetColumn != null)
                                     {
                                         if (this.IsGroupingOrganizerMode())
@@ -669,10 +669,10 @@ namespace Janus.Windows.Schedule
                                 else
                                     dayColumn = this.GetDayColumn(this.caretDate.Date);
 
-                                if (dayColumn != null &&  dayColumn.GetIndex() < this.acj.Count - 1)
+                                if (dayColumn != null &&  dayColumn.GetIndex() < this.dayColumns.Count - 1)
                                 {
                                     int newScaleIndex = dayColumn.GetIndex() + 1;
-                                    DayColumn targetColumn = this.acj.GetItemByScaleIndex(newScaleIndex);
+                                    DayColumn targetColumn = this.dayColumns[newScaleIndex];
                                     if (targetColumn != null)
                                     {
                                         if (this.IsGroupingOrganizerMode())
@@ -893,9 +893,9 @@ namespace Janus.Windows.Schedule
             // column only in the single-day view.
             if (isAfter)
             {
-                for (int index = 0; index < this.acj.Count; index++)
+                for (int index = 0; index < this.dayColumns.Count; index++)
                 {
-                    dayColumn = this.acj.GetItemByScaleIndex(index);
+                    dayColumn = this.dayColumns[index];
 
                     if (this.view == ScheduleView.SingleDay)
                     {
@@ -927,9 +927,9 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                for (int index = this.acj.Count - 1; index >= 0; index--)
+                for (int index = this.dayColumns.Count - 1; index >= 0; index--)
                 {
-                    dayColumn = this.acj.GetItemByScaleIndex(index);
+                    dayColumn = this.dayColumns[index];
 
                     if (this.agu)
                         this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
@@ -1031,10 +1031,10 @@ namespace Janus.Windows.Schedule
             {
                 if (isAfter)
                 {
-                    for (int columnIndex = selectedDayColumn.GetIndex() + 1; columnIndex < this.acj.Count; columnIndex++)
+                    for (int columnIndex = selectedDayColumn.GetIndex() + 1; columnIndex < this.dayColumns.Count; columnIndex++)
                     {
 
-                        startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
+                        startDayColumn = this.dayColumns[columnIndex];
                         if (this.agu)
                             this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
                         else
@@ -1062,7 +1062,7 @@ namespace Janus.Windows.Schedule
                     for (int columnIndex = selectedDayColumn.GetIndex() - 1; columnIndex >= 0; columnIndex--)
                     {
 
-                        startDayColumn = this.acj.GetItemByScaleIndex(columnIndex);
+                        startDayColumn = this.dayColumns[columnIndex];
                         if (this.agu)
                             this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
                         else

@@ -178,7 +178,7 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Left:
 						if (view == ScheduleView.WeekView)
 						{
-							JNSAA jnsaa = c(caretDate.Date);
+							DayColumn jnsaa = c(caretDate.Date);
 							if (jnsaa == null)
 							{
 								return true;
@@ -207,7 +207,7 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Right:
 						if (view == ScheduleView.WeekView)
 						{
-							JNSAA jnsaa2 = c(caretDate.Date);
+							DayColumn jnsaa2 = c(caretDate.Date);
 							if (jnsaa2 == null)
 							{
 								return true;
@@ -399,7 +399,7 @@ namespace Janus.Windows.Schedule
 				return null;
 			}
 			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
-			foreach (JNSAA item in acj)
+			foreach (DayColumn item in dayColumns)
 			{
 				if (view == ScheduleView.DayView)
 				{
@@ -428,7 +428,7 @@ namespace Janus.Windows.Schedule
 			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 			try
 			{
-				foreach (JNSAA item in acj)
+				foreach (DayColumn item in dayColumns)
 				{
 					if (view == ScheduleView.DayView)
 					{
@@ -466,9 +466,9 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private JNSAA b(System.Drawing.Point location)
+		private DayColumn b(System.Drawing.Point location)
 		{
-			foreach (JNSAA item in acj)
+			foreach (DayColumn item in dayColumns)
 			{
 				if (item.rz.Contains(location.X, location.Y))
 				{
@@ -853,7 +853,7 @@ namespace Janus.Windows.Schedule
 
 		private void b(DateTime date)
 		{
-			foreach (JNSAA item in acj)
+			foreach (DayColumn item in dayColumns)
 			{
 				if (item.Appointment == date)
 				{
@@ -862,9 +862,9 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal JNSAA c(DateTime date)
+		internal DayColumn c(DateTime date)
 		{
-			foreach (JNSAA item in acj)
+			foreach (DayColumn item in dayColumns)
 			{
 				if (item.Appointment == date.Date)
 				{
@@ -874,9 +874,9 @@ namespace Janus.Windows.Schedule
 			return null;
 		}
 
-		internal JNSAA a(DateTime date, ScheduleAppointmentOwner owner)
+		internal DayColumn a(DateTime date, ScheduleAppointmentOwner owner)
 		{
-			foreach (JNSAA item in acj)
+			foreach (DayColumn item in dayColumns)
 			{
 				if (item.Appointment == date.Date && owner != null && !(item.Appointment == null) && item.Appointment.Equals(owner))
 				{
@@ -1122,12 +1122,12 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (acv && acj.Count > 1 && view == ScheduleView.DayView && selectedAppointments.Count == 0)
+				if (acv && dayColumns.Count > 1 && view == ScheduleView.DayView && selectedAppointments.Count == 0)
 				{
 					System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 					if (GetAppointmentAt(e.X, e.Y) == null)
 					{
-						foreach (JNSAA item3 in acj)
+						foreach (DayColumn item3 in dayColumns)
 						{
 							// The splitter hot zone is the 5 px strip to the left of each column,
 							// from zo down for the column's height.
@@ -1171,7 +1171,7 @@ namespace Janus.Windows.Schedule
 						}
 						else
 						{
-							JNSAA jNSAA = b(point);
+							DayColumn jNSAA = b(point);
 							if (jNSAA == null || !jNSAA.b())
 							{
 								return;

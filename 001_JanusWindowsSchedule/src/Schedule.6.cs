@@ -61,7 +61,7 @@ namespace Janus.Windows.Schedule
                     if (this.headerArea != null && this.headerArea.Bounds.Contains(mouseDownPoint))
                     {
                         DateTime headerDate = DateTime.MinValue;
-                        foreach (AppointmentCalendarItem dayItem in this.headerArea.DayItems)
+                        foreach (DayColumn dayItem in this.headerArea.DayItems)
                         {
                             if (dayItem.Bounds.Contains(e.X, dayItem.Bounds.Top))
                             {
@@ -139,7 +139,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    AppointmentCalendarItem appointmentCalendarItem = this.GetCalendarItemAt(mouseDownPoint);
+                    DayColumn appointmentCalendarItem = this.GetCalendarItemAt(mouseDownPoint);
                     // A click outside any in-range date returns early and leaves the appointment
                     // selection as it is. Only a caption click raises its event here.
                     if (appointmentCalendarItem == null || !appointmentCalendarItem.IsInRange())
@@ -236,7 +236,7 @@ namespace Janus.Windows.Schedule
         /// date's own style, then the selected or inactive-selected style. The copy's resources are
         /// released after drawing.
         /// </summary>
-        private void DrawCaption(Graphics graphics, Rectangle bounds, AppointmentCalendarItem calendarItem, string text, StringFormat stringFormat)
+        private void DrawCaption(Graphics graphics, Rectangle bounds, DayColumn calendarItem, string text, StringFormat stringFormat)
         {
             Brush brush = null;
             Brush brush2 = null;
@@ -592,14 +592,14 @@ namespace Janus.Windows.Schedule
         /// value. When the list is empty the call is (0, -1) and returns null at once. Example:
         /// with 5 items it probes index 2, then 0..1 or 3..4.
         /// </summary>
-        private AppointmentCalendarItem FindDateItem(DateTime dateTime, int low, int high)
+        private DayColumn FindDateItem(DateTime dateTime, int low, int high)
         {
             if (low > high)
             {
                 return null;
             }
             int index = (high + low) / 2;
-            AppointmentCalendarItem appointmentCalendarItem = this.dateItems.GetItem(index);
+            DayColumn appointmentCalendarItem = this.dateItems.GetItem(index);
             int num = appointmentCalendarItem.GetDate().CompareTo(dateTime);
             if (num == 0)
             {
@@ -619,10 +619,10 @@ namespace Janus.Windows.Schedule
         {
             // A new date item forces dates to be laid out again. An existing item only needs a
             // repaint.
-            AppointmentCalendarItem appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
+            DayColumn appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
             if (appointmentCalendarItem == null)
             {
-                appointmentCalendarItem = new AppointmentCalendarItem(date.Date);
+                appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(new ScheduleFormatStyle(this, PredefinedStyle.None));
                 appointmentCalendarItem.GetFormatStyle().BackColor = backColor;
                 // InsertSorted keeps dateItems in date order, which FindDateItem's binary search
@@ -645,10 +645,10 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public void SetDateForeColor(DateTime date, Color foreColor)
         {
-            AppointmentCalendarItem appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
+            DayColumn appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
             if (appointmentCalendarItem == null)
             {
-                appointmentCalendarItem = new AppointmentCalendarItem(date.Date);
+                appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(new ScheduleFormatStyle(this, PredefinedStyle.None));
                 appointmentCalendarItem.GetFormatStyle().ForeColor = foreColor;
                 this.dateItems.AddItem(appointmentCalendarItem);
@@ -669,13 +669,13 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public void SetDateFormatStyle(DateTime date, ScheduleFormatStyle style)
         {
-            AppointmentCalendarItem appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
+            DayColumn appointmentCalendarItem = this.FindDateItem(date.Date, 0, this.dateItems.Count - 1);
             // style is dereferenced, so it must not be null. It is attached to this schedule
             // before use.
             style.owner = this;
             if (appointmentCalendarItem == null)
             {
-                appointmentCalendarItem = new AppointmentCalendarItem(date.Date);
+                appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(style);
                 this.dateItems.AddItem(appointmentCalendarItem);
                 this.InvalidateDates();
@@ -741,7 +741,7 @@ namespace Janus.Windows.Schedule
         {
             bool flag = true;
             ScheduleFormatStyle scheduleFormatStyle = new ScheduleFormatStyle(this.captionFormatStyle);
-            foreach (AppointmentCalendarItem appointmentCalendarItem in this.layoutItems)
+            foreach (DayColumn appointmentCalendarItem in this.layoutItems)
             {
                 DateTime dateTime = appointmentCalendarItem.GetDate();
                 string text = dateTime.ToLongDateString();
@@ -866,7 +866,7 @@ namespace Janus.Windows.Schedule
             Rectangle bounds = Rectangle.Empty;
             int num8 = num2 / 2;
             int num9 = num2 % 2;
-            AppointmentCalendarItem appointmentCalendarItem;
+            DayColumn appointmentCalendarItem;
             int num10 = 1;
 
             int num12 = base.ClientRectangle.Left;
@@ -884,7 +884,7 @@ namespace Janus.Windows.Schedule
                     bounds = new Rectangle(num12, num3, num5, num8);
                     appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                     if (appointmentCalendarItem == null) {
-                        appointmentCalendarItem = new AppointmentCalendarItem(current, bounds);
+                        appointmentCalendarItem = new DayColumn(current, bounds);
                     }
                     else {
                         appointmentCalendarItem.Bounds = bounds;
@@ -896,7 +896,7 @@ namespace Janus.Windows.Schedule
                         bounds = new Rectangle(num12, num3, num5, num8 + num9);
                         appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                         if (appointmentCalendarItem == null) {
-                            appointmentCalendarItem = new AppointmentCalendarItem(current, bounds);
+                            appointmentCalendarItem = new DayColumn(current, bounds);
                         }
                         else {
                             appointmentCalendarItem.Bounds = bounds;
@@ -907,7 +907,7 @@ namespace Janus.Windows.Schedule
                         bounds = new Rectangle(num12, num3, num5, num2);
                         appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                         if (appointmentCalendarItem == null) {
-                            appointmentCalendarItem = new AppointmentCalendarItem(current, bounds);
+                            appointmentCalendarItem = new DayColumn(current, bounds);
                         }
                         else {
                             appointmentCalendarItem.Bounds = bounds;
@@ -975,7 +975,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private ScheduleHourRangeCollection FindHourRanges(ArrayList items, DateTime dateTime, ScheduleAppointmentOwner owner)
         {
-            foreach (AppointmentCalendarItem appointmentCalendarItem in items)
+            foreach (DayColumn appointmentCalendarItem in items)
             {
                 if (appointmentCalendarItem.GetDate() == dateTime && appointmentCalendarItem.GetOwner() == owner)
                 {

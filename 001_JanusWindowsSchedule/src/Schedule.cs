@@ -74,6 +74,7 @@ namespace Janus.Windows.Schedule
 		private float flatBorderAlpha;
 		private static object licenseContextKey = new object();
 		internal bool appointmentsLayoutDirty;
+		internal DayColumnCollection dayColumns = new DayColumnCollection();
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;

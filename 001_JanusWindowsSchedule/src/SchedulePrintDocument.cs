@@ -1636,7 +1636,7 @@ namespace Janus.Windows.Schedule
 								break;
 							index++;
 							date = date.AddDays(1);
-							dayColumns.GetAt(index).SetHasMoreAppointments(true);
+							dayColumns[index].SetHasMoreAppointments(true);
 						}
 					}
 					else
@@ -2903,7 +2903,7 @@ namespace Janus.Windows.Schedule
 				foreach(AppointmentBox box in displayedAppointments)
 				{
 					boxRect = box.Bounds;
-					day = dayColumns.GetAt(box.DayIndex);
+					day = dayColumns[box.DayIndex];
 					if(layoutPages == LayoutPages.TwoPages)
 					{
 						if(currentPage == 1)
@@ -3361,7 +3361,7 @@ namespace Janus.Windows.Schedule
 							// schedule.Days supplies the date, but the column laid out for this
 							// print (dayColumns) is the one drawn. Both are indexed by pageNumber,
 							// so they must stay in the same order.
-							day = dayColumns.GetAt(pageNumber);
+							day = dayColumns[pageNumber];
 							this.PrepareDayViewContent(day);
 							// The background goes under the grid, time navigator and appointments,
 							// so it must be drawn first.
