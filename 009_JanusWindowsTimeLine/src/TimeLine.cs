@@ -351,7 +351,7 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// Validates at construction time and stores the result in license. At runtime, validation
-        /// runs under a TimeLineLicenseContext, and the caller's context is restored afterwards
+        /// runs under a JNSAN licence context, and the caller's context is restored afterwards
         /// even if Validate throws. At design time, the designer's own context is used unchanged.
         /// LicenseManager.Validate throws LicenseException when no license is granted, so that
         /// exception reaches the caller.
@@ -368,7 +368,7 @@ namespace Janus.Windows.TimeLine
                     LicenseContext previousContext = LicenseManager.CurrentContext;
                     try
                     {
-                        LicenseManager.CurrentContext = new TimeLineLicenseContext();
+                        LicenseManager.CurrentContext = new JNSAN();
 
                         // LockContext stops other code from replacing CurrentContext while
                         // Validate runs. LicenseManager refuses to change a locked context, so the
