@@ -4,7 +4,7 @@ using System.Drawing;
 
 namespace Janus.Windows.Schedule
 {
-	/// <summary>The time rows of one day column (JNSAJ), with the column's date.</summary>
+	/// <summary>A list of headers or time rows (JNSAJ), with the date they belong to.</summary>
 	internal class JNSAK : CollectionBase
 	{
 		private DateTime date;
@@ -26,10 +26,13 @@ namespace Janus.Windows.Schedule
 		}
 	}
 
-	/// <summary>One time row of a day column: its bounds and the time of day it stands for.</summary>
+	/// <summary>A header or time row: its bounds, caption, date and time, and its selected and active (hot) states.</summary>
 	internal class JNSAJ
 	{
-		internal Rectangle uz;
-		internal DateTime Appointment;
+		internal Rectangle Bounds;
+		internal string Text = string.Empty;
+		internal DateTime Date;
+		internal bool Selected;
+		internal bool Active;
 	}
 }

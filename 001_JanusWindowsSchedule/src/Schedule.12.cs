@@ -139,7 +139,7 @@ namespace Janus.Windows.Schedule
 
 			// In week and month views one scroll-bar unit is one week, so the difference in units
 			// times 7 gives the shift in days.
-			int iday = (base.verticalScroll.Value - this.acm) * 7;
+			int iday = (base.verticalScroll.Value - this.firstVisibleRow) * 7;
 
 			int dnumber = 7;
 			if (this.view == ScheduleView.MonthView)
@@ -154,15 +154,15 @@ namespace Janus.Windows.Schedule
 			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
 			if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 			{
-				base.verticalScroll.Value = this.acm;
+				base.verticalScroll.Value = this.firstVisibleRow;
 				return;
 			}
 			if (date < this.f(this.minDate))
 			{
-				base.verticalScroll.Value = this.acm;
+				base.verticalScroll.Value = this.firstVisibleRow;
 				return;
 			}
-			this.acm = base.verticalScroll.Value;
+			this.firstVisibleRow = base.verticalScroll.Value;
 			this.currentDate = this.currentDate.AddDays(iday);
 			this.appointmentsLayoutDirty = true;
 			this.f(null);
@@ -172,11 +172,11 @@ namespace Janus.Windows.Schedule
 
 		private void SetVerticalScrollValue(int value)
 		{
-			if (value != this.acm)
+			if (value != this.firstVisibleRow)
 			{
 				// This uses the same rule as ScrollToPreviousDate: one unit is seven days, and an
 				// out-of-range position puts the scroll bar back to acm.
-				int iday = (value - this.acm) * 7;
+				int iday = (value - this.firstVisibleRow) * 7;
 				int dnumber = 7;
 
 				if (this.view == ScheduleView.MonthView)
@@ -187,15 +187,15 @@ namespace Janus.Windows.Schedule
 				DateTime date = this.currentDate.AddDays(iday);
 				if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
 				{
-					base.verticalScroll.Value = this.acm;
+					base.verticalScroll.Value = this.firstVisibleRow;
 					return;
 				}
 				if (date < this.f(this.minDate))
 				{
-					base.verticalScroll.Value = this.acm;
+					base.verticalScroll.Value = this.firstVisibleRow;
 					return;
 				}
-				this.acm = value;
+				this.firstVisibleRow = value;
 				this.currentDate = date;
 				this.appointmentsLayoutDirty = true;
 				this.f(null);
@@ -227,16 +227,16 @@ namespace Janus.Windows.Schedule
 				switch (eventType)
 				{
 					case ScrollEventType.SmallDecrement:
-						SetVerticalScrollValue(this.acm - 1);
+						SetVerticalScrollValue(this.firstVisibleRow - 1);
 						break;
 					case ScrollEventType.SmallIncrement:
-						SetVerticalScrollValue(this.acm + 1);
+						SetVerticalScrollValue(this.firstVisibleRow + 1);
 						break;
 					case ScrollEventType.LargeDecrement:
-						SetVerticalScrollValue(this.acm - base.verticalScroll.LargeChange);
+						SetVerticalScrollValue(this.firstVisibleRow - base.verticalScroll.LargeChange);
 						break;
 					case ScrollEventType.LargeIncrement:
-						SetVerticalScrollValue(this.acm + base.verticalScroll.LargeChange);
+						SetVerticalScrollValue(this.firstVisibleRow + base.verticalScroll.LargeChange);
 						break;
 					case ScrollEventType.ThumbPosition:
 						SetVerticalScrollValue(base.verticalScroll.Value);
@@ -247,7 +247,7 @@ namespace Janus.Windows.Schedule
 				}
 				// With ContinuousScroll set, acm is made to follow the scroll-bar position after
 				// the call.
-				if (this.acm != base.verticalScroll.Value && this.continuousScroll) this.acm = base.verticalScroll.Value;
+				if (this.firstVisibleRow != base.verticalScroll.Value && this.continuousScroll) this.firstVisibleRow = base.verticalScroll.Value;
 			}
 		}
 		internal override void OnAreaStyleChanged(EventArgs e)
@@ -341,7 +341,7 @@ namespace Janus.Windows.Schedule
 					default:
 						if (this.view != ScheduleView.DayView)
 						{
-							base.verticalScroll.Value = this.acm;
+							base.verticalScroll.Value = this.firstVisibleRow;
 							return;
 						}
 						// In day view the stored vertical position is aci.c(), or 0 when aci is
@@ -377,7 +377,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						base.verticalScroll.Value = this.acm;
+						base.verticalScroll.Value = this.firstVisibleRow;
 					}
 					return;
 				case 1:
@@ -645,10 +645,10 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void SetOwner(Point point)
 		{
-			point = this.acf.PointToClient(point);
+			point = this.headerControl.PointToClient(point);
 			if (!this.ag())
 			{
-				foreach (DateShowingArea sda in this.acf.tq)
+				foreach (DateShowingArea sda in this.headerControl.tq)
 				{
 					if (sda.rz.Contains(point))
 					{
@@ -694,7 +694,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (DateShowingArea dsa in this.acf.tq)
+				foreach (DateShowingArea dsa in this.headerControl.tq)
 				{
 					if (dsa.rz.Contains(point))
 					{
@@ -765,7 +765,7 @@ namespace Janus.Windows.Schedule
 		[Browsable(false)]
 		public int AllDayAreaHeight
 		{
-			get { if (this.acf != null) return this.acf.Height; else return 0; }
+			get { if (this.headerControl != null) return this.headerControl.Height; else return 0; }
 		}
 		/// <summary>
 		/// Allows the user to add new appointments by some kind of mouse actions.
@@ -840,7 +840,7 @@ namespace Janus.Windows.Schedule
 				}
 				foreach (ScheduleButton sb in this.monthItems)
 				{
-					Point p = this.acf.PointToClient(Cursor.Position);
+					Point p = this.headerControl.PointToClient(Cursor.Position);
 					if (sb.jz.Contains(p.X, p.Y))
 					{
 						sb.a(e);
@@ -966,7 +966,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.Bounds.Contains(positionToCheck))
 				{
-					if (!this.acf.Bounds.Contains(positionToCheck))
+					if (!this.headerControl.Bounds.Contains(positionToCheck))
 					{
 						// Scrolling starts when the cursor is within aar pixels of an edge and,
 						// unless acc is empty, has moved more than 5 pixels toward that edge. agi
@@ -1176,7 +1176,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void Drag(Point point, ScheduleAppointmentOwner csa)
 		{
-			if (this.acf.Bounds.Contains(point))
+			if (this.headerControl.Bounds.Contains(point))
 			{
 				// Drags over the all-day area are handled by SetOwner, using the cursor's screen
 				// position.

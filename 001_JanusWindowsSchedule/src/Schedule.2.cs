@@ -311,7 +311,7 @@ namespace Janus.Windows.Schedule
 
 			// Whole weeks scrolled past the acm origin, in days. AddDays throws when the result
 			// falls outside the DateTime range, and then the label falls back to ze.
-			int i = (base.GetScrollInfo().GetValue() - acm) * 7;
+			int i = (base.GetScrollInfo().GetValue() - firstVisibleRow) * 7;
 			try
 			{
 				date = currentDate.AddDays(i);
@@ -371,8 +371,8 @@ namespace Janus.Windows.Schedule
 				yv.Dispose();
 				yv = null;
 			}
-			if (acf != null && !acf.IsDisposed)
-				HelperControl(acf, true);
+			if (headerControl != null && !headerControl.IsDisposed)
+				HelperControl(headerControl, true);
 			if (xw != null)
 			{
 				try
@@ -478,7 +478,7 @@ namespace Janus.Windows.Schedule
 						// value move by the same amount, so the week that DrawDateLabel works out
 						// is kept.
 						int currentViewIndex = (int)((currentDate.Ticks - oldValue.Ticks) / (TimeSpan.TicksPerDay * 7));
-						acm += currentViewIndex;
+						firstVisibleRow += currentViewIndex;
 						ScheduleScrollInfo scrollInfo = base.GetScrollInfo();
 						scrollInfo.SetValue(scrollInfo.GetValue() + currentViewIndex);
 						UpdateViewDates();
@@ -544,8 +544,8 @@ namespace Janus.Windows.Schedule
 		public void ResetDates()
 		{
 			dates = new DateCollection(this);
-			if (acf != null)
-				acf.SetCollection(dates);
+			if (headerControl != null)
+				headerControl.SetCollection(dates);
 			appointmentsLayoutDirty = true;
 			InvalidateSchedule();
 		}
@@ -719,13 +719,13 @@ namespace Janus.Windows.Schedule
 					if (view == ScheduleView.DayView)
 					{
 						#region -> Helper
-						if (acf != null)
+						if (headerControl != null)
 						{
-							HelperControl(acf, true);
-							acf.Dispose();
-							acf = null;
+							HelperControl(headerControl, true);
+							headerControl.Dispose();
+							headerControl = null;
 
-							Controls.Remove(acf);
+							Controls.Remove(headerControl);
 							AdjustHelperControlsMargin();
 						}
 						#endregion
@@ -875,8 +875,8 @@ namespace Janus.Windows.Schedule
 			position = duration / minuteInterval;
 
 			int yStartVal = headerHeight;
-			if (acf != null)
-				yStartVal = acf.Bottom;
+			if (headerControl != null)
+				yStartVal = headerControl.Bottom;
 
 			// Each array in zm is one side-by-side column of slots. If the slots are free here,
 			// the appointment takes them. Otherwise it moves to the next column, and a new column
@@ -1135,8 +1135,8 @@ namespace Janus.Windows.Schedule
 				// The column arrays are needed only during this pass.
 				slotColumns = null;
 
-				if (acf != null)
-					acf.BringToFront();
+				if (headerControl != null)
+					headerControl.BringToFront();
 
 				afw = false;
 				#endregion
@@ -1186,7 +1186,7 @@ namespace Janus.Windows.Schedule
 
 		private void AutoResizeTimeLine(UpcomingAppointment appointmentBounds, DateTime date)
 		{
-			int dayWidth = acf.DayWidth;
+			int dayWidth = headerControl.DayWidth;
 
 			int LeftLimit = 0;
 			// Starts acq day widths left of ach and grows by one day width for every column

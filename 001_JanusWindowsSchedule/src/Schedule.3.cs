@@ -16,8 +16,8 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private bool ArrangeAppointments(Graphics g)
         {           
-           if(acf != null)
-           	acf._useCustomPosition = false;
+           if(headerControl != null)
+           	headerControl._useCustomPosition = false;
            // Every element loses its selection and layout first, so elements not arranged below
            // stay hidden.
            foreach(AppointmentElement app in monthItems)
@@ -72,8 +72,8 @@ namespace Janus.Windows.Schedule
 	           		if(eapp.layoutRect.Left < dayAreaLeft || eapp.layoutRect.Left > ClientRectangle.Right)
            				eapp.layoutRect = Rectangle.Empty;
 	           		
-           			if(acf != null)	           		
-   						acf.Invalidate();
+           			if(headerControl != null)	           		
+   						headerControl.Invalidate();
 	           	}
            	}
            }
@@ -85,9 +85,9 @@ namespace Janus.Windows.Schedule
            if(headerHeight < auxArea)
            {
            	headerHeight = auxArea;
-           	if(acf != null)
+           	if(headerControl != null)
            	{
-           		acf.Height = headerHeight;
+           		headerControl.Height = headerHeight;
            		UpdateLayout(g);
            		return true;
            	}
@@ -725,8 +725,8 @@ namespace Janus.Windows.Schedule
                 {
                 	dayNavigationButtons = value;
 	                // The setting is stored even before acf exists.
-	                if(acf != null)
-	                    acf.SetNavigationStyle(value);
+	                if(headerControl != null)
+	                    headerControl.SetNavigationStyle(value);
                 }
             }
         }

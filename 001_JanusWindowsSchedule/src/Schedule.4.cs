@@ -420,8 +420,8 @@ namespace Janus.Windows.Schedule
                     case Keys.Shift | Keys.Up:
                         if (this.caretDate.Date < this.DateRange.Start.Date)
                         {
-                            this.EnsureVisible(acm - 1);
-                            this.verticalScroll.Value = this.acm;
+                            this.EnsureVisible(firstVisibleRow - 1);
+                            this.verticalScroll.Value = this.firstVisibleRow;
                         }
                         break;
                     case Keys.Right:
@@ -430,8 +430,8 @@ namespace Janus.Windows.Schedule
                     case Keys.Shift | Keys.Down:
                         if (this.caretDate > this.DateRange.End)
                         {
-                            this.EnsureVisible(acm + 1);
-                            this.verticalScroll.Value = this.acm;
+                            this.EnsureVisible(firstVisibleRow + 1);
+                            this.verticalScroll.Value = this.firstVisibleRow;
                         }
                         break;
                 }
@@ -520,8 +520,8 @@ namespace Janus.Windows.Schedule
                 if (dt != this.caretDate.Date)
                     return dt;
 
-                this.EnsureVisible(acm - 1);
-                this.verticalScroll.Value = this.acm;
+                this.EnsureVisible(firstVisibleRow - 1);
+                this.verticalScroll.Value = this.firstVisibleRow;
                 // Update(null) must follow the scroll so that GetDateAt reads the scrolled layout
                 // rather than the old one.
                 this.Update(null);
@@ -540,8 +540,8 @@ namespace Janus.Windows.Schedule
                 if (dt != this.caretDate.Date)
                     return dt;
 
-                this.EnsureVisible(acm + 1);
-                this.verticalScroll.Value = this.acm;
+                this.EnsureVisible(firstVisibleRow + 1);
+                this.verticalScroll.Value = this.firstVisibleRow;
                 // Same as above: repaint before re-reading the border date.
                 this.Update(null);
 

@@ -44,12 +44,12 @@ namespace Janus.Windows.Schedule
 						num = verticalScroll.Value - verticalScroll.LargeChange;
 						// If num equals acm, acm is moved by one before g runs. verticalScroll.Value then
 						// receives acm, not num.
-						if (num == acm)
+						if (num == firstVisibleRow)
 						{
-							acm++;
+							firstVisibleRow++;
 						}
 						g(num);
-						verticalScroll.Value = acm;
+						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
 				}
@@ -63,12 +63,12 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						num2 = verticalScroll.Value + verticalScroll.LargeChange;
-						if (num2 == acm)
+						if (num2 == firstVisibleRow)
 						{
-							acm--;
+							firstVisibleRow--;
 						}
 						g(num2);
-						verticalScroll.Value = acm;
+						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
 				}
@@ -435,7 +435,7 @@ namespace Janus.Windows.Schedule
 						empty = item.rz;
 						empty.Width += empty.Left;
 						empty.X = 0;
-						if (acf.Bounds.Contains(location) && empty.Contains(location.X, item.rz.Top))
+						if (headerControl.Bounds.Contains(location) && empty.Contains(location.X, item.rz.Top))
 						{
 							return item.Appointment.Date;
 						}
@@ -443,12 +443,12 @@ namespace Janus.Windows.Schedule
 						{
 							foreach (JNSAJ item2 in item.Appointment)
 							{
-								empty = item2.uz;
+								empty = item2.Bounds;
 								empty.Width += empty.Left;
 								empty.X = 0;
 								if (empty.Contains(location.X, location.Y))
 								{
-									return item.Appointment.Date.Add(item2.Appointment.TimeOfDay);
+									return item.Appointment.Date.Add(item2.Date.TimeOfDay);
 								}
 							}
 						}
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
 				a(new JNSAC(this, item.Appointment, xy));
 				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
-					acf.Controls.Add(appointmentEditor);
+					headerControl.Controls.Add(appointmentEditor);
 				}
 				else
 				{
@@ -1156,7 +1156,7 @@ namespace Janus.Windows.Schedule
 						if (view == ScheduleView.DayView)
 						{
 							this.e(point);
-							if (acf == null || !acf.Bounds.Contains(e.X, e.Y))
+							if (headerControl == null || !headerControl.Bounds.Contains(e.X, e.Y))
 							{
 								DateTime dateTime2 = a(point);
 								if (dateTime2 > DateTime.MinValue)
@@ -1251,12 +1251,12 @@ namespace Janus.Windows.Schedule
 				{
 					if (h())
 					{
-						g(acm + 1);
+						g(firstVisibleRow + 1);
 					}
 				}
 				else if (delta > 0 && h())
 				{
-					g(acm - 1);
+					g(firstVisibleRow - 1);
 				}
 			}
 			else if (ownerDropDown != null)

@@ -75,6 +75,7 @@ namespace Janus.Windows.Schedule
 		private static object licenseContextKey = new object();
 		internal bool appointmentsLayoutDirty;
 		internal DayColumnCollection dayColumns = new DayColumnCollection();
+		internal JNSAE headerControl;
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;
