@@ -48,11 +48,11 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.user == null)
 			{
-				this._apps = this.parentCollection._FindAppointmentsOfDayTime(this.date) ; return ;
+				this._apps = this.parentCollection.GetAppointmentsAt(this.date) ; return ;
 			}
 			else 
 			{
-				this._apps = this.parentCollection._FindAppointmentsOfDayTime(this.date, this.user.Value) ; return ;
+				this._apps = this.parentCollection.GetAppointmentsAt(this.date, this.user.Value) ; return ;
 			}
 		}
 	}

@@ -316,8 +316,8 @@ namespace Janus.Windows.Schedule
 
 		internal void DrawAllDayEventSwitches() 
 		{ 
-			ael.a();
-			DayElementSwitch eachOwner;
+			dayEntries._Clear();
+			JNSY eachOwner;
 			// Group mode makes one switch per owner per date. With no dates in zf, the single date
 			// ze is used.
 			if (this.IsGroupByMode())
@@ -328,14 +328,14 @@ namespace Janus.Windows.Schedule
 					{
 						foreach (DateTime dt in this.dates)
 						{
-							eachOwner = new DayElementSwitch(appointments, dt, false, owner);
-							ael.a(eachOwner);							
+							eachOwner = new JNSY(appointments, dt, false, owner);
+							dayEntries._Add(eachOwner);							
 						}
 					}
 					else
 					{
-						eachOwner = new DayElementSwitch(appointments, currentDate, false, owner);
-						ael.a(eachOwner);	
+						eachOwner = new JNSY(appointments, currentDate, false, owner);
+						dayEntries._Add(eachOwner);	
 					}
 				}
 			}
@@ -345,14 +345,14 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (DateTime dt in this.dates)
 					{
-						eachOwner = new DayElementSwitch(appointments, dt, false, afi);
-						ael.a(eachOwner);
+						eachOwner = new JNSY(appointments, dt, false, afi);
+						dayEntries._Add(eachOwner);
 					}
 				}
 				else
 				{
-					eachOwner = new DayElementSwitch(appointments, currentDate, false, afi);
-					ael.a(eachOwner);	
+					eachOwner = new JNSY(appointments, currentDate, false, afi);
+					dayEntries._Add(eachOwner);	
 					return;
 				}
 			}
@@ -360,14 +360,14 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (DateTime dt in this.dates)
 				{
-					DayElementSwitch allDaySwitch = new DayElementSwitch(appointments, dt, false);
-					ael.a(allDaySwitch);
+					JNSY allDaySwitch = new JNSY(appointments, dt, false);
+					dayEntries._Add(allDaySwitch);
 				}
 			}
 			else
 			{
-				DayElementSwitch allDaySwitch = new DayElementSwitch(appointments, currentDate, false);
-				ael.a(allDaySwitch);
+				JNSY allDaySwitch = new JNSY(appointments, currentDate, false);
+				dayEntries._Add(allDaySwitch);
 			}
 		}
 

@@ -925,10 +925,10 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (AppointmentGroup group in ael)
+				foreach (JNSY group in dayEntries)
 				{
 					ScheduleAppointmentDateComparer sc = new ScheduleAppointmentDateComparer();
-					group.GetAppointments().Sort(sc);
+					group._Apps.Sort(sc);
 				}
 			}
 		}
@@ -987,11 +987,11 @@ namespace Janus.Windows.Schedule
 					// appointments for the day are shown. Otherwise only the current owner's are
 					// shown.
 					if (IsOwnerView())
-						localDisplayArray = ael.GetGroup(owner.Date, owner.Owner).GetAppointments();
+						localDisplayArray = dayEntries[owner.Date, owner.Owner]._Apps;
 					else if (CurrentOwner == null)
-						localDisplayArray = ael.GetGroup(owner.Date).GetAppointments();
+						localDisplayArray = dayEntries[owner.Date]._Apps;
 					else
-						localDisplayArray = ael.GetGroup(owner.Date, CurrentOwner).GetAppointments();
+						localDisplayArray = dayEntries[owner.Date, CurrentOwner]._Apps;
 					dayAppointments = localDisplayArray;
 
 					#region -> Make the appointment ready for drawing

@@ -900,9 +900,9 @@ namespace Janus.Windows.Schedule
                     if (this.view == ScheduleView.SingleDay)
                     {
                         if (this.agu)
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = dayEntries[dayColumn.GetDate(), dayColumn.GetOwner()]._Apps;
                         else
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = dayEntries[dayColumn.GetDate()]._Apps;
                     }
 
                     if (this.dayAppointments.Count > 0)
@@ -932,9 +932,9 @@ namespace Janus.Windows.Schedule
                     dayColumn = this.dayColumns[index];
 
                     if (this.agu)
-                        this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate(), dayColumn.GetOwner()).GetAppointments();
+                        this.dayAppointments = dayEntries[dayColumn.GetDate(), dayColumn.GetOwner()]._Apps;
                     else
-                        this.dayAppointments = this.ael.GetAppointmentsForDayView(dayColumn.GetDate()).GetAppointments();
+                        this.dayAppointments = dayEntries[dayColumn.GetDate()]._Apps;
 
                     if (this.dayAppointments.Count > 0)
                         nextAppointmentRectangle = this.GetExactAppointmentRectangle((ScheduleAppointment)this.dayAppointments[0]);
@@ -1000,7 +1000,7 @@ namespace Janus.Windows.Schedule
                     return true;
                 }
 
-                this.dayAppointments = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate(), selectedDayColumn.GetOwner()).GetAppointments();
+                this.dayAppointments = dayEntries[selectedDayColumn.GetDate(), selectedDayColumn.GetOwner()]._Apps;
 
             }
             else
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.Schedule
                     return true;
                 }
 
-                this.dayAppointments = this.ael.GetAppointmentsForDayView(selectedDayColumn.GetDate()).GetAppointments();
+                this.dayAppointments = dayEntries[selectedDayColumn.GetDate()]._Apps;
 
             }
 
@@ -1036,9 +1036,9 @@ namespace Janus.Windows.Schedule
 
                         startDayColumn = this.dayColumns[columnIndex];
                         if (this.agu)
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = dayEntries[startDayColumn.GetDate(), startDayColumn.GetOwner()]._Apps;
                         else
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = dayEntries[startDayColumn.GetDate()]._Apps;
 
 
                         if (this.dayAppointments.Count > 0)
@@ -1064,9 +1064,9 @@ namespace Janus.Windows.Schedule
 
                         startDayColumn = this.dayColumns[columnIndex];
                         if (this.agu)
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate(), startDayColumn.GetOwner()).GetAppointments();
+                            this.dayAppointments = dayEntries[startDayColumn.GetDate(), startDayColumn.GetOwner()]._Apps;
                         else
-                            this.dayAppointments = this.ael.GetAppointmentsForDayView(startDayColumn.GetDate()).GetAppointments();
+                            this.dayAppointments = dayEntries[startDayColumn.GetDate()]._Apps;
 
                         if (this.dayAppointments.Count > 0)
                         {

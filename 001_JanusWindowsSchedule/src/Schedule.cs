@@ -76,6 +76,7 @@ namespace Janus.Windows.Schedule
 		internal bool appointmentsLayoutDirty;
 		internal DayColumnCollection dayColumns = new DayColumnCollection();
 		internal JNSAE headerControl;
+		private JNSZ dayEntries = new JNSZ();
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;
