@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine
             set
             {
                 if (value != null &&
-                    value.ParentTimeLine != this)
+                    value.GetOwnerControl() != this)
                 {
                     throw new InvalidOperationException("currentLayout cannot be a layout from another timeline." +
                                                         "The layout should be a given timeline's layouts." +
@@ -163,13 +163,13 @@ namespace Janus.Windows.TimeLine
                     // cannot be made current again until it is reloaded with allowEdit = true.
                     if (currentLayout != null)
                     {
-                        currentLayout.ParentTimeLine = null;
+                        currentLayout.SetControl(null);
                         currentLayout.AllowEdit = false;
                     }
                     currentLayout = value;
                     if (currentLayout != null)
                     {
-                        currentLayout.ParentTimeLine = this;
+                        currentLayout.SetControl(this);
                     }
 
                     // While inInit, only the reference is swapped; the control state is not
@@ -240,7 +240,7 @@ namespace Janus.Windows.TimeLine
             // current binding and CurrentLayout is not changed.
             if (data != null)
             {
-                this.Deserialize(data.GetLayoutReader(), tempLayout.SerializationMode);
+                this.Deserialize(data.GetLayoutReader(), tempLayout.GetPersistenceMode());
                 this.SetDataSource(dataSource, dataMember, true);
             }
         }
@@ -325,16 +325,16 @@ namespace Janus.Windows.TimeLine
                 if (ShouldSerializeDesignTimeLayout())
                 {
                     TimeLineLayout layout = new TimeLineLayout();
-                    layout.SerializationMode = PersistenceMode.Fields |
+                    layout.SetPersistenceMode(PersistenceMode.Fields |
                                                 PersistenceMode.StoredFilters |
                                                 PersistenceMode.FilterCondition |
                                                 PersistenceMode.GroupHeaderTotals |
                                                 PersistenceMode.InternalImageList |
                                                 PersistenceMode.FormatConditions |
                                                 PersistenceMode.Groups |
-                                                PersistenceMode.WorkingHourSchema;
+                                                PersistenceMode.WorkingHourSchema);
                     JanusLayoutWriter jlw = new JanusLayoutWriter();
-                    this.Serialize(jlw, layout.SerializationMode);
+                    this.Serialize(jlw, layout.GetPersistenceMode());
 
                     JanusLayoutWriter.StoreInLayout(PropNames.TimeLine, jlw, layout);
 
@@ -351,14 +351,14 @@ namespace Janus.Windows.TimeLine
                 // value reaches LoadLayout, which throws ArgumentNullException.
                 if (value != null)
                 {
-                    value.SerializationMode = PersistenceMode.Fields |
+                    value.SetPersistenceMode(PersistenceMode.Fields |
                                                 PersistenceMode.StoredFilters |
                                                 PersistenceMode.FilterCondition |
                                                 PersistenceMode.GroupHeaderTotals |
                                                 PersistenceMode.InternalImageList |
                                                 PersistenceMode.FormatConditions |
                                                 PersistenceMode.Groups |
-                                                PersistenceMode.WorkingHourSchema;
+                                                PersistenceMode.WorkingHourSchema);
                 }
                 LoadLayout(value);
             }
@@ -374,45 +374,45 @@ namespace Janus.Windows.TimeLine
             if (this.fields.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.Fields) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.Fields) == 0)
                     return true;
             }
             if (this.logicalItems.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.Items) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.Items) == 0)
                     return true;
             }
             if (this.groupTotalsSchema.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.GroupHeaderTotals) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.GroupHeaderTotals) == 0)
                     return true;
             }
             if (this.DesignTimeFilters.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.StoredFilters) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.StoredFilters) == 0)
                     return true;
             }
             if (this.FilterCondition != null)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.FilterCondition) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.FilterCondition) == 0)
                     return true;
             }
             if (this.InternalImageList != null &&
                 this.InternalImageList.Images.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.InternalImageList) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.InternalImageList) == 0)
                     return true;
             }
             if (this.workingHoursSchema.WorkingHoursRange.Count > 0 ||
                 this.workingHoursSchema.Exceptions.Count > 0)
             {
                 if (currentLayout == null ||
-                    (currentLayout.SerializationMode & PersistenceMode.WorkingHourSchema) == 0)
+                    (currentLayout.GetPersistenceMode() & PersistenceMode.WorkingHourSchema) == 0)
                     return true;
             }
             return false;
@@ -433,7 +433,7 @@ namespace Janus.Windows.TimeLine
 
             // Serialize layout. Not layout string.
             JanusLayoutWriter jlw = new JanusLayoutWriter();
-            this.Serialize(jlw, layout.SerializationMode);
+            this.Serialize(jlw, layout.GetPersistenceMode());
 
             JanusLayoutWriter.StoreInLayout(PropNames.TimeLine, jlw, layout);
 

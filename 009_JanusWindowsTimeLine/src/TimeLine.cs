@@ -452,57 +452,57 @@ namespace Janus.Windows.TimeLine
                 // Each section is written only when its PersistenceMode flag is clear in the
                 // layout's mask. The working-hour schema at the next check is the exception: it is
                 // written only when its flag is set. Check that polarity before adding a flag.
-                if ((this.currentLayout.a() & PersistenceMode.Fields) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.Fields) == 0)
                 {
                     d(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.Groups) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.Groups) == 0)
                 {
                     this.b(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.WorkingHourSchema) != 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.WorkingHourSchema) != 0)
                 {
                     c(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.GroupHeaderTotals) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.GroupHeaderTotals) == 0)
                 {
                     g(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.StoredFilters) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.StoredFilters) == 0)
                 {
                     h(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.FilterCondition) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.FilterCondition) == 0)
                 {
                     i(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.InternalImageList) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.InternalImageList) == 0)
                 {
                     j(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.AppearanceProperties) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.AppearanceProperties) == 0)
                 {
                     m(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.OtherProperties) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.OtherProperties) == 0)
                 {
                     k(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.FormatConditions) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.FormatConditions) == 0)
                 {
                     e(info);
                 }
 
-                if ((this.currentLayout.a() & PersistenceMode.DropDownCalendar) == 0)
+                if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.DropDownCalendar) == 0)
                 {
                     l(info);
                 }
