@@ -556,7 +556,7 @@ namespace Janus.Windows.TimeLine
                 // also belong to this TimeLine. Null skips these checks and means no filter.
                 if (value != null)
                 {
-                    if (value.FilterCondition != null && !value.FilterCondition.Validate(this))
+                    if (value.FilterCondition != null && !value.FilterCondition.IsValidForTimeLine(this))
                     {
                         throw new InvalidOperationException("FilterCondition should contain the same number of conditions as the number of levels in the TimeLine");
                     }
@@ -564,7 +564,7 @@ namespace Janus.Windows.TimeLine
                     {
                         throw new InvalidOperationException("Can't use a stored filter of another TimeLine");
                     }
-                    if (!value.FilterCondition.Validate(this))
+                    if (!value.FilterCondition.IsValidForTimeLine(this))
                     {
                         throw new InvalidOperationException("FilterCondition should contain the same number of conditions as the number of levels in the TimeLine");
                     }
@@ -648,7 +648,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (FilterConditionApplied != null)
                 {
-                    if (FilterConditionApplied.IsValid(item))
+                    if (FilterConditionApplied.IsValidForTimeLine(item))
                     {
                         this.items.BindingAddNew(item);
                     }

@@ -252,7 +252,7 @@ namespace Janus.Windows.TimeLine
 						// Case sensitivity changes filter results only for fields used in the
 						// filter. Grouping is always recomputed because group keys may merge or
 						// split.
-						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.IsFieldInFilter(this))
+						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
 							TimeLine.ApplyFilter();
 
 						TimeLine.RegroupData();
@@ -402,7 +402,7 @@ namespace Janus.Windows.TimeLine
 
 					if (TimeLine != null)
 					{
-						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.IsFieldInFilter(this))
+						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
 							TimeLine.ApplyFilter();
 					    OnPropertyValueChanged();
 					}
@@ -416,7 +416,7 @@ namespace Janus.Windows.TimeLine
 					// dataMember is assigned.
 					if (TimeLine != null)
 					{
-						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.IsFieldInFilter(this))
+						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
 							TimeLine.ApplyFilter();
                         OnPropertyValueChanged();
 					}
@@ -538,7 +538,7 @@ namespace Janus.Windows.TimeLine
 						// When the field takes part in the applied filter, only the filter is
 						// re-applied. The method returns before the collection change
 						// notification.
-						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.IsFieldInFilter(this))
+						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
 						{
 							TimeLine.ApplyFilter();
 							return;

@@ -38,7 +38,7 @@ namespace Janus.Windows.TimeLine
 				// Adding to InnerList skips the CollectionBase insert hooks, so the control is not
 				// told of a field until it is filled in below.
 				this.InnerList.Add(field);
-				field.parent = this;
+				field.collection = this;
 				field.index = n;
 
 				n++;
@@ -90,10 +90,10 @@ namespace Janus.Windows.TimeLine
         {
             // A field keeps one parent; it is refused if it belongs to this or any other
             // collection.
-            if (field.parent != null)
+            if (field.collection != null)
             {
                 string strException = "";
-                if (field.parent == this)
+                if (field.collection == this)
                     strException = "The specified TimeLine field was already added to this TimeLine";
                 else
                     strException = "The specified TimeLine field is already a member of another TimeLine.\r\n"+
@@ -101,7 +101,7 @@ namespace Janus.Windows.TimeLine
                 throw new InvalidOperationException(strException);
             }
 
-            field.parent = this;
+            field.collection = this;
             field.index = this.Count;
             List.Add(field);
 			if (field.ItemsImage)
@@ -116,10 +116,10 @@ namespace Janus.Windows.TimeLine
             for (int i = 0; i < fields.Length; i++)
             {
                 TimeLineField field = fields[i];
-                if (field.parent != null)
+                if (field.collection != null)
                 {
                     string strException = "";
-                    if (field.parent == this)
+                    if (field.collection == this)
                         strException = "The specified TimeLine field was already added to this TimeLine";
                     else
                         strException = "The specified TimeLine field is already a member of another TimeLine.\r\n" +
@@ -129,7 +129,7 @@ namespace Janus.Windows.TimeLine
                     throw new InvalidOperationException(strException);
                 }
                 field.index = this.Count;
-                field.parent = this;
+                field.collection = this;
                 List.Add(field);
             }
             this.bAddToList = true;
@@ -171,7 +171,7 @@ namespace Janus.Windows.TimeLine
             // fields are always renumbered from zero.
             if (bAddToList)
             {
-                ((TimeLineField) value).parent = null;
+                ((TimeLineField) value).collection = null;
                 ((TimeLineField) value).index = -1;
                 OXChangeCollection((TimeLineField) value, EditType.Remove);
             }
@@ -190,7 +190,7 @@ namespace Janus.Windows.TimeLine
             {
                 foreach (TimeLineField field in List)
                 {
-                    field.parent = null;
+                    field.collection = null;
                     field.index = -1;
                 }
             }

@@ -513,7 +513,7 @@ namespace Janus.Windows.TimeLine
             // When a filter condition is set, it decides the result alone, and Field, the operator
             // and the values are ignored.
             if (innerFilterCondition != null)
-                return innerFilterCondition.IsValid(item);
+                return innerFilterCondition.IsValidForTimeLine(item);
 
 
             if (itemDataRow == null || this.Field == null)
@@ -624,7 +624,7 @@ namespace Janus.Windows.TimeLine
             get
             {
                 if (innerOwner != null)
-                    return innerOwner.TimeLine;
+                    return innerOwner.tLine;
                 return null;
             }
         }
@@ -647,7 +647,7 @@ namespace Janus.Windows.TimeLine
             // This assumes that an owning collection always has a TimeLine; the result is not
             // checked for null.
             if (innerOwner != null)
-                innerOwner.TimeLine.Invalidate();
+                innerOwner.tLine.Invalidate();
         }
 
         #region IJanusFormatCondition Members

@@ -30,7 +30,7 @@ namespace Janus.Windows.TimeLine
                 // The condition is attached to this collection and given its index before its
                 // stored values are read into it.
                 InnerList.Add(condition);
-                condition.SetCollection(this);
+                condition.SetOwner(this);
                 condition.Index = i;
                 i++;
                 pv.DeserializeObject(condition);
@@ -70,7 +70,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (condition == null) throw new System.ArgumentNullException();
 			// A condition may belong to only one collection at a time.
-			if (condition.GetCollection() != null) throw new System.InvalidOperationException();
+			if (condition.Owner != null) throw new System.InvalidOperationException();
 			
 			if(condition.SetTimeLine(tLine) == false)
 				throw new System.ArgumentException();
@@ -79,7 +79,7 @@ namespace Janus.Windows.TimeLine
 			// position.
 			condition.Index = List.Count;
 			InnerList.Add(condition);
-			condition.SetCollection(this);
+			condition.SetOwner(this);
 			OnColChanged();
 		}
 
@@ -97,7 +97,7 @@ namespace Janus.Windows.TimeLine
 					// Count already includes the condition just added, so its index is Count minus
 					// one.
 					conditions[i].Index = this.Count - 1;
-					conditions[i].SetCollection(this);
+					conditions[i].SetOwner(this);
 				}
 			}
 			OnColChanged();
@@ -127,7 +127,7 @@ namespace Janus.Windows.TimeLine
 			if (condition == null) throw new System.ArgumentNullException();
 
 			InnerList.Remove(condition);
-			condition.SetCollection(null);
+			condition.SetOwner(null);
 			// Removing shifts later items down, so every index is renumbered to match its
 			// position.
 			UpdateIndexes();
@@ -151,7 +151,7 @@ namespace Janus.Windows.TimeLine
 			// sees every condition and can detach each one and mark it with index -1.
 			foreach(TimeLineFormatCondition condition in this)
 			{
-				condition.SetCollection(null);
+				condition.SetOwner(null);
 				condition.Index = -1;
 			}
 		}

@@ -339,7 +339,7 @@ namespace Janus.Windows.TimeLine
 						return items.Count;
 
 					foreach (RowNode node in items)
-						if (filterCondition.Evaluate(node.Record))
+						if (filterCondition.match(node.Record))
 							cnt++;
 
 					return cnt;
@@ -352,7 +352,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 
@@ -379,7 +379,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 
@@ -408,7 +408,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach(RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 
@@ -431,7 +431,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 
@@ -451,7 +451,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 
@@ -471,7 +471,7 @@ namespace Janus.Windows.TimeLine
 
 					foreach (RowNode node in items)
 					{
-						if (filterCondition == null || filterCondition.Evaluate(node.Record))
+						if (filterCondition == null || filterCondition.match(node.Record))
 						{
 							val = node.Record.GetValue(field);
 

@@ -38,7 +38,7 @@ namespace Janus.Windows.TimeLine
 			while (item != null)
 			{
 				this._array.Add(item);
-				item.SetOwner(this);
+				item.Owner = this;
 				i++;
 				item = (TimeLineValueListItem)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "Item" + i, typeof(TimeLineValueListItem), null);
 			}
@@ -269,7 +269,7 @@ namespace Janus.Windows.TimeLine
 				throw new InvalidOperationException("The value object specified cannot be null");
 			
 			this._array.Add(item);
-			item.SetOwner(this);
+			item.Owner = this;
 			Invalidate();
 		}
         void Invalidate()
@@ -291,7 +291,7 @@ namespace Janus.Windows.TimeLine
 			foreach(TimeLineValueListItem item in items)
 			{                        
 				this._array.Add(item);
-                item.SetOwner(this);
+                item.Owner = this;
 			}
             Invalidate();
 		}
@@ -304,14 +304,14 @@ namespace Janus.Windows.TimeLine
 		{
 			TimeLineValueListItem item = new TimeLineValueListItem(value, text, image);
 			this._array.Add(item);
-            item.SetOwner(this);
+            item.Owner = this;
 		}
 		private void Add(object value, string text, Image image)
 		{
 			TimeLineValueListItem item = new TimeLineValueListItem(value, text, -1);
 			item.Image = image;
 			this._array.Add(item);
-            item.SetOwner(this);
+            item.Owner = this;
 		}
 		/// <summary>
 		/// Gets an element of the collection by its index.
@@ -385,7 +385,7 @@ namespace Janus.Windows.TimeLine
 		public void Remove(TimeLineValueListItem item)
 		{
 			this._array.Remove(item);
-            item.SetOwner(null);
+            item.Owner = null;
 			Invalidate();
 		}
 

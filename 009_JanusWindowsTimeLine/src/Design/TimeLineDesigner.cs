@@ -338,7 +338,7 @@ namespace Janus.Windows.TimeLine.Design
             // Match Formats stays enabled for a composite filter even when it reports itself
             // empty.
             if (this.Filter != null)
-                buttonMatchFormats.Enabled = (!Filter.IsEmpty()) || Filter.IsComposite;
+                buttonMatchFormats.Enabled = (!Filter.HasNoConditions()) || Filter.IsComposite;
             else
                 buttonMatchFormats.Enabled = false;
 

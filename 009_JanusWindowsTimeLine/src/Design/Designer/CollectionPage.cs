@@ -213,7 +213,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             for (int i = 0; i < this.elements.Count; i++)
             {
                 TimeLineFormatCondition item = (TimeLineFormatCondition)this.elements[i];
-                if (!item.CheckApplyTo(((TimeLineFormatConditionCollection)collection).TimeLine))
+                if (!item.CheckApplyTo(((TimeLineFormatConditionCollection)collection).tLine))
                 {
                     this.listBox.SelectedIndex = i;
                     MessageBox.Show("The applies to format condition with root " +
@@ -238,7 +238,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
 
             TimeLineFormatConditionCollection col = (TimeLineFormatConditionCollection)collection;
 
-			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(col.tLine)).BeginInit();
 			col.Clear();
 			TimeLineFormatCondition[] objs = new TimeLineFormatCondition[elements.Count];
             elements.CopyTo(objs);
@@ -250,14 +250,14 @@ namespace Janus.Windows.TimeLine.Design.Designer
                 obj.SetCollectionInternal(null);
             }
 			col.AddRange(objs);
-			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(col.tLine)).EndInit();
 
 			return true;
         }
 
         private bool CheckGroups()
         {
-            TimeLine t = ((TimeLineGroupCollection)collection).TimeLine;
+            TimeLine t = ((TimeLineGroupCollection)collection).timeLine;
             for (int i = 0; i < this.elements.Count; i++)
             {
                 TimeLineGroup item = (TimeLineGroup)this.elements[i];
@@ -286,7 +286,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
 
             TimeLineGroupCollection col = (TimeLineGroupCollection)collection;
 
-			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(col.timeLine)).BeginInit();
 			col.Clear();
 			TimeLineGroup[] objs = new TimeLineGroup[elements.Count];
             elements.CopyTo(objs);
@@ -296,7 +296,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
                 obj.Collection = null;
             }
 			col.AddRange(objs);
-			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(col.timeLine)).EndInit();
 
 			return true;
         }
@@ -353,7 +353,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         {
             // The stored filter collection reaches its TimeLine through GetTimeLine() and not
             // through a TimeLine property.
-            TimeLine t = ((TimeLineStoredFilterCollection)collection).GetTimeLine();
+            TimeLine t = ((TimeLineStoredFilterCollection)collection).TimeLine;
             for (int i = 0; i < this.elements.Count; i++)
             {
                 TimeLineStoredFilter item = (TimeLineStoredFilter)this.elements[i];
@@ -387,11 +387,11 @@ namespace Janus.Windows.TimeLine.Design.Designer
             // The TimeLine's active filter is remembered before Clear, because clearing may reset
             // FilterCondition to null.
             TimeLineStoredFilter selectedCondition = null;
-            if (col.GetTimeLine().FilterCondition is TimeLineStoredFilter)
-                selectedCondition = (TimeLineStoredFilter)col.GetTimeLine().FilterCondition;
+            if (col.TimeLine.FilterCondition is TimeLineStoredFilter)
+                selectedCondition = (TimeLineStoredFilter)col.TimeLine.FilterCondition;
             
 
-			((System.ComponentModel.ISupportInitialize)(col.GetTimeLine())).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).BeginInit();
 			col.Clear();
 			TimeLineStoredFilter[] objs = new TimeLineStoredFilter[elements.Count];
 			elements.CopyTo(objs);
@@ -404,13 +404,13 @@ namespace Janus.Windows.TimeLine.Design.Designer
             // The remembered filter is restored only when the TimeLine lost its filter and that
             // filter still belongs to this collection after AddRange, which means the user kept it
             // in the list.
-            if (selectedCondition != null && col.GetTimeLine().FilterCondition == null)
+            if (selectedCondition != null && col.TimeLine.FilterCondition == null)
             {
                 if (selectedCondition.GetCollection() == col)
-                    col.GetTimeLine().FilterCondition = selectedCondition;
+                    col.TimeLine.FilterCondition = selectedCondition;
             }
 
-			((System.ComponentModel.ISupportInitialize)(col.GetTimeLine())).EndInit();
+			((System.ComponentModel.ISupportInitialize)(col.TimeLine)).EndInit();
            
 
 			return true;
