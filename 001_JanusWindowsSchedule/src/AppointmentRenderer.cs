@@ -46,7 +46,7 @@ namespace Janus.Windows.Schedule
 					{
 						int imageIndex = this.schedule.RecurrenceExceptionImageIndex;
 						if (imageIndex == -2)
-							return this.schedule.al()[3];
+							return this.schedule.Images[3];
 						if (imageIndex >=0 && this.imageList != null && imageIndex < this.imageList.Images.Count)
 							return this.imageList.Images[imageIndex];
 					}
@@ -54,7 +54,7 @@ namespace Janus.Windows.Schedule
 					{
 						int imageIndex = this.schedule.RecurrenceImageIndex;
 						if (imageIndex == -2)
-							return this.schedule.al()[2];
+							return this.schedule.Images[2];
 						if (imageIndex >=0 && this.imageList != null && imageIndex < this.imageList.Images.Count)
 							return this.imageList.Images[imageIndex];
 					}
@@ -74,7 +74,7 @@ namespace Janus.Windows.Schedule
 				{
 					int imageIndex = this.schedule.ReminderImageIndex;
 					if (imageIndex == -2)
-						return this.schedule.al()[4];
+						return this.schedule.Images[4];
 					if (imageIndex >=0 && this.imageList != null && imageIndex < this.imageList.Images.Count)
 						return this.imageList.Images[imageIndex];
 				}
@@ -141,7 +141,7 @@ namespace Janus.Windows.Schedule
 			this.view = view;
 			this.date = date;
 			this.schedule = schedule;
-			this.imageList = schedule.am();
+			this.imageList = schedule.ImageList;
 			this.allowEdit = schedule.AllowEdit;
 			this.allowDrag = schedule.AllowAppointmentDrag;
 			this.InitToolTipTimer();
@@ -239,9 +239,9 @@ namespace Janus.Windows.Schedule
 				pen = SystemPens.ControlDarkDark;
 				Image img = null;
 				if (dayTime)
-					img = this.schedule.al()[1];
+					img = this.schedule.Images[1];
 				else 
-					img = this.schedule.al()[0];
+					img = this.schedule.Images[0];
 				graph.DrawImageUnscaled(img,(int)rec.X,(int)rec.Y) ;
 				
 				Bitmap b = null;
@@ -1539,7 +1539,7 @@ namespace Janus.Windows.Schedule
 		// draws the object. This is "worker" function
 		public void Draw(Graphics graph)
 		{
-			this.borderPen = this.schedule.ak();
+			this.borderPen = this.schedule.GetOutLinePen(this.schedule.AppointmentOutLineColor);
 			// The day view draws timed appointments with a separate routine. Every other view, and
 			// any all-day appointment, uses DrawAppointment.
 			if ((this.view != ScheduleView.Day) || this.allDay)

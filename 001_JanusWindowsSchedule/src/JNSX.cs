@@ -276,7 +276,7 @@ namespace Janus.Windows.Schedule
 			b=null;
 			using (Pen penLine = new Pen(_lineColor)) 
 			{
-				JNSAD.DrawRectangle(g, penLine , base.ClientRectangle);
+				JNSAD.a(g, penLine , base.ClientRectangle);
 			}
 			// Releases the fonts the style created while this paint was drawing.
 			_windowStyle.DisposeResources();

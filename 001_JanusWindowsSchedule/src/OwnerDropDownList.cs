@@ -488,7 +488,7 @@ namespace Janus.Windows.Schedule
       {
         try
         {
-          ImageList imageList = this.schedule.am();
+          ImageList imageList = this.schedule.ImageList;
           if (imageList != null && owner.ImageIndex < imageList.Images.Count)
             img = imageList.Images[owner.ImageIndex];
         }

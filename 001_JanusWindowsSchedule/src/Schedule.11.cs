@@ -810,7 +810,7 @@ namespace Janus.Windows.Schedule
 					return Janus.Windows.Schedule.HitTest.Appointment;
 				}
 
-				if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView )
+				if (this.view == Janus.Windows.Schedule.ScheduleView.DayView )
 				{
 					if (this.dayHeaderArea != null)
 					{
@@ -893,7 +893,7 @@ namespace Janus.Windows.Schedule
 				}
 			}
             
-			if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView )
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView )
 			{
 				foreach(ScheduleAppointmentLocation app in this.appointmentBoundsCommon)
 				{
@@ -997,7 +997,7 @@ namespace Janus.Windows.Schedule
 		public DateTime GetDateAt(int x, int y)
 		{
 			DateTime start;
-			if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView)
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{
 				Rectangle rect = Rectangle.Empty;
                 
@@ -1052,7 +1052,7 @@ namespace Janus.Windows.Schedule
 		public DateTime GetDateTimeAt(int x, int y)
 		{
 			DateTime date = this.GetDateAt(x, y);
-			if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView)
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{
 				// If no interval is hit the time is zero, so the result falls at midnight.
 				TimeSpan time = this.GetTimeAt(x, y);
@@ -1068,7 +1068,7 @@ namespace Janus.Windows.Schedule
 			{
 				rect = monthArea.Bounds;
 				// Day view stretches each column to x = 0, as GetDateAt does.
-				if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView)
+				if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 				{
 					rect.Width += rect.Left;
 					rect.X = 0;
@@ -1085,7 +1085,7 @@ namespace Janus.Windows.Schedule
         
 		internal IntervalArea GetIntervalAreaAt(int x, int y)
 		{
-			if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView)
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{
 				Rectangle rect = Rectangle.Empty;
 
@@ -1309,7 +1309,7 @@ namespace Janus.Windows.Schedule
 			{
 				app.Bounds = Rectangle.Empty;
 			}
-			if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView && this.dayHeaderArea != null)
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView && this.dayHeaderArea != null)
 			{
 				this.dayHeaderArea.HasLayoutUpdated = true;
 			}
@@ -1494,7 +1494,7 @@ namespace Janus.Windows.Schedule
 			
             // Removing an appointment that lasts a day or more in day view forces the layout to be
             // rebuilt.
-            if (this.scheduleView == Janus.Windows.Schedule.ScheduleView.DayView && type == EditType.Remove && app.Duration.TotalDays >= 1.0)
+            if (this.view == Janus.Windows.Schedule.ScheduleView.DayView && type == EditType.Remove && app.Duration.TotalDays >= 1.0)
 			{
 				this.justUpdateLayout = true;
 			}

@@ -806,7 +806,7 @@ namespace Janus.Windows.Schedule
 		}
 		internal string[] GetDataSourceValues()
 		{
-			if (this.J() != null)
+			if (this.ListManager != null)
 			{
 				ArrayList arrayList = new ArrayList();
 				PropertyDescriptorCollection descs = this.listManager.GetItemProperties();
@@ -972,7 +972,7 @@ namespace Janus.Windows.Schedule
 						// unless acc is empty, has moved more than 5 pixels toward that edge. agi
 						// selects vertical scrolling and agj the forward direction, as
 						// OnScrollTimerTick reads them.
-						if (positionToCheck.Y + this.rowHeight > this.j())
+						if (positionToCheck.Y + this.rowHeight > this.GetClientBottom())
 						{
 							if (this.autoScrollAnchor.IsEmpty || positionToCheck.Y - this.autoScrollAnchor.Y > 5)
 							{
@@ -1001,7 +1001,7 @@ namespace Janus.Windows.Schedule
 									isNeedToScroll = true;
 								}
 							}
-							else if (positionToCheck.X + this.rowHeight > this.i())
+							else if (positionToCheck.X + this.rowHeight > this.GetClientRight())
 							{
 								if (this.autoScrollAnchor.IsEmpty || positionToCheck.X - this.autoScrollAnchor.X > 5)
 								{
@@ -1083,13 +1083,13 @@ namespace Janus.Windows.Schedule
 
 		private void UpdateColumnGuides(int i, int j)
 		{
-			Rectangle rect = new Rectangle(this.dayAreaLeft - 4, this.ClientRectangle.Top, this.i() - (this.dayAreaLeft - 4), this.ClientRectangle.Height);
+			Rectangle rect = new Rectangle(this.dayAreaLeft - 4, this.ClientRectangle.Top, this.GetClientRight() - (this.dayAreaLeft - 4), this.ClientRectangle.Height);
 			if (rect.Contains(i, j))
 			{
 				i -= (this.dayAreaLeft - 4);
 				if (i > 0)
 				{
-					int widthspace = this.i() - (this.dayAreaLeft - 4);
+					int widthspace = this.GetClientRight() - (this.dayAreaLeft - 4);
 					// Spacing is the width divided by the number of columns that fit at the
 					// cursor's distance, capped at acj.Count. For example, 600 pixels with the
 					// cursor 150 in gives 4 columns spaced 150 apart.
@@ -1116,12 +1116,12 @@ namespace Janus.Windows.Schedule
 			{
 				int x = this.dayAreaLeft - 4;
 				int y = this.headerHeight + 2;
-				int width = this.j() - y;
+				int width = this.GetClientBottom() - y;
 				System.Drawing.Point StartPoint = System.Drawing.Point.Empty;
 				System.Drawing.Point EndPoint = System.Drawing.Point.Empty;
 				if (this.agk != -1)
 				{
-					while (x < this.i())
+					while (x < this.GetClientRight())
 					{
 						Rectangle aa = new Rectangle(x, y, 1, y + width);
 						base.Invalidate(aa, true);
@@ -1133,7 +1133,7 @@ namespace Janus.Windows.Schedule
 				x = this.dayAreaLeft - 4;
 				if (this.agk != -1)
 				{
-					while (x < this.i())
+					while (x < this.GetClientRight())
 					{
 						StartPoint = PointToScreen(new Point(x, y));
 						EndPoint = PointToScreen(new Point(x, y + width));

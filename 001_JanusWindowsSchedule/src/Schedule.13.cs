@@ -70,8 +70,8 @@ namespace Janus.Windows.Schedule
 										copy.sourceAppointment.Owner);
 						
 						appointmentList.Remove(copy);
-						if (copy == focusedAppointment)
-							focusedAppointment = copy.sourceAppointment;
+						if (copy == currentAppointment)
+							currentAppointment = copy.sourceAppointment;
 
 						selection.Add(copy.sourceAppointment);
 					}
@@ -91,9 +91,9 @@ namespace Janus.Windows.Schedule
 
 
 				if (HasOwnerColumns())
-					EnsureVisible(focusedAppointment.StartTime, this.GetOwnerIndex(focusedAppointment.Owner));
+					EnsureVisible(currentAppointment.StartTime, this.GetOwnerIndex(currentAppointment.Owner));
 				else
-					EnsureVisible(focusedAppointment.StartTime);
+					EnsureVisible(currentAppointment.StartTime);
 
 				viewDirty = true;
 				appointmentsLayoutDirty = true;
@@ -138,7 +138,7 @@ namespace Janus.Windows.Schedule
 			// appointment stays at its last valid position.
 			if (owner != null && (allowAppointmentDrag & AllowAppointmentDrag.OwnerChange) != AllowAppointmentDrag.OwnerChange)
 			{
-				if (! owner.IsSameOwner(focusedAppointment.Owner))
+				if (! owner.IsSameOwner(currentAppointment.Owner))
 				{
 					return;
 				}
@@ -183,8 +183,8 @@ namespace Janus.Windows.Schedule
 							appointmentList.Remove(sa);
 							sa.sourceAppointment.SetTimeSpan(sa.StartTime, sa.EndTime, sa.Owner);
 							
-							if (sa == focusedAppointment)
-								focusedAppointment = sa.sourceAppointment;
+							if (sa == currentAppointment)
+								currentAppointment = sa.sourceAppointment;
 							
 							selection.Add(sa.sourceAppointment);
 						}
@@ -207,8 +207,8 @@ namespace Janus.Windows.Schedule
 							
 							sa.sourceAppointment.SetSelected(false);
 							
-							if (sa.sourceAppointment == focusedAppointment)
-								focusedAppointment = sa;
+							if (sa.sourceAppointment == currentAppointment)
+								currentAppointment = sa;
 							
 							appointmentList.AddInternal(sa);
 							SelectedAppointments.Add(sa);

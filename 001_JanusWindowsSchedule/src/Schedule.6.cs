@@ -74,16 +74,16 @@ namespace Janus.Windows.Schedule
                             // Shift extends the selection from the anchor, which stays put. The
                             // range ends one step past the later end so that both ends are
                             // included.
-                            if (Control.ModifierKeys == Keys.Shift && this.selectionAnchor != DateTime.MinValue)
+                            if (Control.ModifierKeys == Keys.Shift && this.selectionStart != DateTime.MinValue)
                             {
                                 this.InvalidateSelection();
-                                if (headerDate > this.selectionAnchor)
+                                if (headerDate > this.selectionStart)
                                 {
-                                    this.SelectRange(new DateRange(this.selectionAnchor, headerDate.AddDays(1.0)));
+                                    this.SelectRange(new DateRange(this.selectionStart, headerDate.AddDays(1.0)));
                                 }
                                 else
                                 {
-                                    this.SelectRange(new DateRange(headerDate, this.selectionAnchor.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(headerDate, this.selectionStart.AddMinutes((double)this.timeInterval)));
                                 }
                                 this.InvalidateSelection();
                             }
@@ -91,7 +91,7 @@ namespace Janus.Windows.Schedule
                             {
                                 this.InvalidateSelection();
                                 this.SelectRange(headerDate, headerDate.AddDays(1.0));
-                                this.selectionAnchor = headerDate;
+                                this.selectionStart = headerDate;
                                 this.selectionFocus = headerDate;
                                 this.InvalidateSelection();
                             }
@@ -105,16 +105,16 @@ namespace Janus.Windows.Schedule
                         DateTime dateTime = this.HitTestDateTime(mouseDownPoint);
                         if (!dateTime.Equals(DateTime.MinValue))
                         {
-                            if (Control.ModifierKeys == Keys.Shift && this.selectionAnchor != DateTime.MinValue)
+                            if (Control.ModifierKeys == Keys.Shift && this.selectionStart != DateTime.MinValue)
                             {
                                 this.InvalidateSelection();
-                                if (dateTime > this.selectionAnchor)
+                                if (dateTime > this.selectionStart)
                                 {
-                                    this.SelectRange(new DateRange(this.selectionAnchor, dateTime.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(this.selectionStart, dateTime.AddMinutes((double)this.timeInterval)));
                                 }
                                 else
                                 {
-                                    this.SelectRange(new DateRange(dateTime, this.selectionAnchor.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(dateTime, this.selectionStart.AddMinutes((double)this.timeInterval)));
                                 }
                                 this.InvalidateSelection();
                             }
@@ -122,7 +122,7 @@ namespace Janus.Windows.Schedule
                             {
                                 this.InvalidateSelection();
                                 this.SelectRange(dateTime, dateTime.AddMinutes((double)this.timeInterval));
-                                this.selectionAnchor = dateTime;
+                                this.selectionStart = dateTime;
                                 this.selectionFocus = dateTime;
                                 this.InvalidateSelection();
                             }
@@ -153,16 +153,16 @@ namespace Janus.Windows.Schedule
                     DateTime clickedDate = appointmentCalendarItem.GetDate().Date;
                     if (!clickedDate.Equals(DateTime.MinValue))
                     {
-                        if (Control.ModifierKeys == Keys.Shift && this.selectionAnchor != DateTime.MinValue)
+                        if (Control.ModifierKeys == Keys.Shift && this.selectionStart != DateTime.MinValue)
                         {
                             this.InvalidateSelection();
-                            if (clickedDate > this.selectionAnchor)
+                            if (clickedDate > this.selectionStart)
                             {
-                                this.SelectRange(new DateRange(this.selectionAnchor, clickedDate.AddDays(1.0)));
+                                this.SelectRange(new DateRange(this.selectionStart, clickedDate.AddDays(1.0)));
                             }
                             else
                             {
-                                this.SelectRange(new DateRange(clickedDate, this.selectionAnchor.AddDays(1.0)));
+                                this.SelectRange(new DateRange(clickedDate, this.selectionStart.AddDays(1.0)));
                             }
                             this.InvalidateSelection();
                         }
@@ -170,7 +170,7 @@ namespace Janus.Windows.Schedule
                         {
                             this.InvalidateSelection();
                             this.SelectRange(clickedDate, clickedDate.AddDays(1.0));
-                            this.selectionAnchor = clickedDate;
+                            this.selectionStart = clickedDate;
                             this.selectionFocus = clickedDate;
                             this.InvalidateSelection();
                         }
@@ -383,13 +383,13 @@ namespace Janus.Windows.Schedule
             if (this.view == ScheduleView.MonthView)
             {
                 days = this.weeks * 7;
-                this.Date = this.date.AddDays((double)days);
+                this.Date = this.currentDate.AddDays((double)days);
                 return;
             }
             if (this.View == ScheduleView.WeekView)
             {
                 days = 7;
-                this.Date = this.date.AddDays((double)days);
+                this.Date = this.currentDate.AddDays((double)days);
                 return;
             }
             if (this.View == ScheduleView.DayView)
@@ -408,7 +408,7 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                this.Date = this.date.AddDays(7.0);
+                this.Date = this.currentDate.AddDays(7.0);
             }
         }
 
@@ -421,13 +421,13 @@ namespace Janus.Windows.Schedule
             if (this.view == ScheduleView.MonthView)
             {
                 days = this.weeks * 7;
-                this.Date = this.date.AddDays((double)(-days));
+                this.Date = this.currentDate.AddDays((double)(-days));
                 return;
             }
             if (this.view == ScheduleView.WeekView)
             {
                 days = 7;
-                this.Date = this.date.AddDays((double)(-days));
+                this.Date = this.currentDate.AddDays((double)(-days));
                 return;
             }
             if (this.View == ScheduleView.DayView)
@@ -446,7 +446,7 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                this.Date = this.date.AddDays(-7.0);
+                this.Date = this.currentDate.AddDays(-7.0);
             }
         }
 
@@ -541,7 +541,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.isInitializing)
             {
-                this.SetPendingDate(this.date);
+                this.SetPendingDate(this.currentDate);
                 return;
             }
             int num = 7;
@@ -553,19 +553,19 @@ namespace Janus.Windows.Schedule
                 // show 7.
                 num = this.weeks * 7;
             }
-            this.date = this.GetFirstDayOfWeek(this.date);
-            DateTime dateTime = this.date;
+            this.currentDate = this.GetFirstDayOfWeek(this.currentDate);
+            DateTime dateTime = this.currentDate;
             // If the last shown day would pass the week holding maxDate, the date steps back a
             // week through the Date setter instead of filling the list here.
-            if (this.date.AddDays((num - 1)) > this.GetLastDayOfWeek(this.maxDate))
+            if (this.currentDate.AddDays((num - 1)) > this.GetLastDayOfWeek(this.maxDate))
             {
-                this.Date = this.date.AddDays(-7);
+                this.Date = this.currentDate.AddDays(-7);
             }
             else
             {
                 // A date before the first week of minDate jumps to that week and returns without
                 // filling the list in this pass.
-                if (this.date < this.GetFirstDayOfWeek(this.minDate))
+                if (this.currentDate < this.GetFirstDayOfWeek(this.minDate))
                 {
                     this.Date = this.GetFirstDayOfWeek(this.minDate);
                     return;

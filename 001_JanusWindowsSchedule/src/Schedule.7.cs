@@ -310,15 +310,15 @@ namespace Janus.Windows.Schedule
         internal bool DoesListSupportChangeNotification()
         {
             // A null list, or any list that isn't an IBindingList, counts as not notifying.
-            if (J().List == null)
+            if (ListManager.List == null)
                 return false;
 
-            if (!(typeof(IBindingList).IsAssignableFrom(J().List.GetType())))
+            if (!(typeof(IBindingList).IsAssignableFrom(ListManager.List.GetType())))
             {
                 return false;
             }
 
-            return ((IBindingList)J().List).SupportsChangeNotification;
+            return ((IBindingList)ListManager.List).SupportsChangeNotification;
         }
 
         /// <summary>
@@ -345,7 +345,7 @@ namespace Janus.Windows.Schedule
                 {
                     // With a notifying list, a rebuild happens here only when the list differs
                     // from acy. A reset of the same list arrives through _ListChanged as Reset.
-                    if (J().List != acy)
+                    if (ListManager.List != acy)
                     {
                         appointments.a();
                         allAppointments.a();

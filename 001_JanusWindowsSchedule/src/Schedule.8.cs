@@ -89,7 +89,7 @@ namespace Janus.Windows.Schedule
 			if (!this.applyCurrentThemeOnAppointmentsCheckboxes) layoutWriter.AddValue("ApplyCurrentThemeOnAppointmentCheckboxes", this.applyCurrentThemeOnAppointmentsCheckboxes);
 			// Date is always written, with no default check. On load, the DateTime.Today fallback
 			// therefore applies only to readers that were not produced by this method.
-			layoutWriter.AddValue("Date", date);
+			layoutWriter.AddValue("Date", currentDate);
 			if (this.currentWeek != -1) layoutWriter.AddValue("CurrentWeek", this.currentWeek);
 			if (this.copyAppointmentWhileDragging) layoutWriter.AddValue("CopyAppointmentWhileDragging", this.copyAppointmentWhileDragging);
 			if (this.weekStart != ScheduleDayOfWeek.Sunday) layoutWriter.AddValue("WeekStart", this.weekStart);

@@ -407,7 +407,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (baseStyle.Schedule != null) 
 				{
-					this.backColorAlphaMode = baseStyle.Schedule.ai();
+					this.backColorAlphaMode = baseStyle.Schedule.DefaultBackColorAlphaMode;
 				} 
 				else if (this.calendar != null) 
 				{
@@ -418,7 +418,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (baseStyle.Schedule != null) 
 				{
-					this.foreColorAlphaMode = baseStyle.Schedule.aj();
+					this.foreColorAlphaMode = baseStyle.Schedule.DefaultForeColorAlphaMode;
 				} 
 				else if (this.calendar != null) 
 				{

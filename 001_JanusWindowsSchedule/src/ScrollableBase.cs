@@ -346,18 +346,18 @@ namespace Janus.Windows.Schedule
 				if ((this._visualStyleAreas.ControlBorderStyle == VisualStyle.Office2003) || this._visualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == VisualStyle.Office2003)
 				{
 					Pen shadow3DLight = new Pen(data.shadow3DLightPen);					
-					r = JNSAD.DrawBorderRectangle(g, shadow3DLight, r);
+					r = JNSAD.a(g, shadow3DLight, r);
 					shadow3DLight.Dispose();
 					shadow3DLight = null;
 				}
 				else
 				{						
-					r = JNSAD.DrawBorderRectangle(g, data.FrozenPen, r);
-					JNSAD.DrawBorderRectangle(g, SystemPens.ControlLightLight, r);
+					r = JNSAD.a(g, data.FrozenPen, r);
+					JNSAD.a(g, SystemPens.ControlLightLight, r);
 				}
 			}
 			else
-				JNSAD.DrawSchedule3DBorderControl(g, ScrollBarStyle, r, this.ControlBorderStyle);
+				JNSAD.a(g, ScrollBarStyle, r, this.ControlBorderStyle);
 		}
 
 		/// <summary>

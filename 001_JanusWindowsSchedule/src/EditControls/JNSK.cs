@@ -62,7 +62,7 @@ namespace Janus.Windows.Schedule.EditControls
 
          // Paint border
 
-         JNSAD.DrawBorder( e.Graphics, SystemPens.ControlDark, bounds );
+         JNSAD.a( e.Graphics, SystemPens.ControlDark, bounds );
 
          bounds.Inflate( -4, -4 );
 
