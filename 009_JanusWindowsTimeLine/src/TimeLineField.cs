@@ -253,9 +253,9 @@ namespace Janus.Windows.TimeLine
 						// filter. Grouping is always recomputed because group keys may merge or
 						// split.
 						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
-							TimeLine.ApplyFilter();
+							TimeLine.ProcessFilter();
 
-						TimeLine.RegroupData();
+						TimeLine.RebuildRows();
 						TimeLine.Refresh();
 					}
 				}
@@ -403,7 +403,7 @@ namespace Janus.Windows.TimeLine
 					if (TimeLine != null)
 					{
 						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
-							TimeLine.ApplyFilter();
+							TimeLine.ProcessFilter();
 					    OnPropertyValueChanged();
 					}
 					else
@@ -417,7 +417,7 @@ namespace Janus.Windows.TimeLine
 					if (TimeLine != null)
 					{
 						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
-							TimeLine.ApplyFilter();
+							TimeLine.ProcessFilter();
                         OnPropertyValueChanged();
 					}
 					dataMember = value;
@@ -485,7 +485,7 @@ namespace Janus.Windows.TimeLine
 					{
 						if (group.Field.Equals(this))
 						{
-							TimeLine.RegroupData();
+							TimeLine.RebuildRows();
 						}
 					}
 				}
@@ -540,7 +540,7 @@ namespace Janus.Windows.TimeLine
 						// notification.
 						if (TimeLine.FilterConditionApplied != null && TimeLine.FilterConditionApplied.UsesField(this))
 						{
-							TimeLine.ApplyFilter();
+							TimeLine.ProcessFilter();
 							return;
 						}
 					    OnPropertyValueChanged();
@@ -561,7 +561,7 @@ namespace Janus.Windows.TimeLine
 				// source on every read and overwrites whatever was set before.
 				if (collection != null)
 					if (!collection.TimeLine.IsManagerLocked)
-						typeCode = collection.TimeLine.GetPropertyType(this);
+						typeCode = collection.TimeLine.GetItemFieldType(this);
 
 				return typeCode;
 			}
@@ -737,7 +737,7 @@ namespace Janus.Windows.TimeLine
 					// through to ImageIndex.
 					if (serializeHasValueList)
 					{
-						object value = TimeLine.GetPropertyValue(item, this);
+						object value = TimeLine.GetItemFieldValue(item, this);
 						TimeLineValueListItem valueListItem = ValueList[value];
 						if (valueListItem != null)
 						{
@@ -783,7 +783,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (serializeHasValueList)
 					{
-						object value = TimeLine.GetPropertyValue(item, this);
+						object value = TimeLine.GetItemFieldValue(item, this);
 						TimeLineValueListItem valueListItem = ValueList[value];
 						if (valueListItem != null)
 						{
@@ -823,9 +823,9 @@ namespace Janus.Windows.TimeLine
 						// The TimeLine holds a single item image field, so turning this off clears
 						// it entirely rather than restoring any previous field.
 						if (value)
-							TimeLine.SetItemImageField(this);
+							TimeLine.SetItemsImageField(this);
 						else
-							TimeLine.SetItemImageField(null);
+							TimeLine.SetItemsImageField(null);
 
 					}
 				}

@@ -70,10 +70,10 @@ namespace Janus.Windows.TimeLine.Internal
                     if (field.CompareTarget == FieldCompareTarget.Text)
                     {
                         if (x1 != null)
-                            x1 = this.tl.GetFormattedText(x1, field);
+                            x1 = this.tl.GetItemFieldFormattedValue(x1, field);
 
                         if (y1 != null)
-                            y1 = this.tl.GetFormattedText(y1, field);
+                            y1 = this.tl.GetItemFieldFormattedValue(y1, field);
                     }
                     result = ListBoxUtils.Compare(x1, y1, null, tlGroup.GroupInterval);
                     if (result != 0)
