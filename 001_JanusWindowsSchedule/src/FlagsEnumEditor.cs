@@ -175,32 +175,32 @@ namespace Janus.Windows.Schedule
             {
                 // Items are compared through JNSAD.Compare against the stored none/all values of
                 // the enum being edited.
-                if (JNSAD.Compare(_allValue, colItem,null) == 0)
+                if (JNSAD.a(_allValue, colItem,null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (JNSAD.Compare(cbl.Items[i],_noneValue,null)==0)
+                            if (JNSAD.a(cbl.Items[i],_noneValue,null)==0)
                             {
                                 // SetItemChecked inside ItemCheck raises this handler again for
                                 // each item; those nested calls land in the branches below.
                                 cbl.SetItemChecked(i, false);
                             }
-                            else if (JNSAD.Compare(cbl.Items[i], _allValue, null) != 0)
+                            else if (JNSAD.a(cbl.Items[i], _allValue, null) != 0)
                             {
                                 cbl.SetItemChecked(i, true);
                             }
                         }
                     }
                 }
-                else if (JNSAD.Compare(colItem, _noneValue, null) == 0)
+                else if (JNSAD.a(colItem, _noneValue, null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (JNSAD.Compare(cbl.Items[i],_noneValue,null) != 0)
+                            if (JNSAD.a(cbl.Items[i],_noneValue,null) != 0)
                             {
                                 cbl.SetItemChecked(i, false);
                             }

@@ -372,18 +372,18 @@ namespace Janus.Windows.Schedule
                 return bounds;
             Pen pen = (Pen)null;
             if (borderStyle == BorderStyle.Flat)
-                return JNSAD.a(graphics, style.c(), bounds);
+                return JNSAD.a(graphics, style.GetControlDarkPen(), bounds);
             switch (borderStyle)
             {
                 case BorderStyle.RaisedLight3D:
                 case BorderStyle.Raised:
-                    pen = style.d();
+                    pen = style.GetControlLightPen();
                     break;
                 case BorderStyle.SunkenLight3D:
-                    pen = style.e();
+                    pen = style.GetControlDarkPen();
                     break;
                 case BorderStyle.Sunken:
-                    pen = style.f();
+                    pen = style.GetControlDarkDarkPen();
                     break;
             }
             graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
@@ -391,16 +391,16 @@ namespace Janus.Windows.Schedule
             switch (borderStyle)
             {
                 case BorderStyle.Raised:
-                    pen = style.f();
+                    pen = style.GetControlDarkDarkPen();
                     break;
                 case BorderStyle.RaisedLight3D:
-                    pen = style.e();
+                    pen = style.GetControlDarkPen();
                     break;
                 case BorderStyle.SunkenLight3D:
-                    pen = style.d();
+                    pen = style.GetControlLightPen();
                     break;
                 case BorderStyle.Sunken:
-                    pen = style.d();
+                    pen = style.GetControlLightPen();
                     break;
             }
             graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
@@ -408,10 +408,10 @@ namespace Janus.Windows.Schedule
             if (borderStyle == BorderStyle.Raised || borderStyle == BorderStyle.Sunken)
             {
                 bounds.Inflate(-1, -1);
-                pen = borderStyle != BorderStyle.Raised ? style.e() : style.b();
+                pen = borderStyle != BorderStyle.Raised ? style.GetControlDarkPen() : style.GetLightLightPen();
                 graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
                 graphics.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
-                pen = borderStyle != BorderStyle.Raised ? style.b() : style.e();
+                pen = borderStyle != BorderStyle.Raised ? style.GetLightLightPen() : style.GetControlDarkPen();
                 graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
                 graphics.DrawLine(pen, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
             }

@@ -156,7 +156,7 @@ namespace Janus.Windows.Schedule
 			if (_dispose) { return ; }
 					
 			_timer.Enabled = false ;
-			JNSAD.SetCapture(this, false) ;
+			JNSAD.b(this, false) ;
 			_CloseDropDown(cancel);
 			_isDropped=false;
 			// The calendar receives the final selection, which is DateTime.MinValue when the mouse
@@ -222,7 +222,7 @@ namespace Janus.Windows.Schedule
 		
 			// Captures the mouse so moves and the release outside the window still reach this
 			// control.
-			JNSAD.SetCapture(this, true);
+			JNSAD.b(this, true);
 		}
 	  	
 		/// <summary>
