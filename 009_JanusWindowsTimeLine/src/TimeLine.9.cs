@@ -394,10 +394,10 @@ namespace Janus.Windows.TimeLine
 					// The old item's tooltip is torn down before the new one is considered.
 					if (hoverItem != null)
 					{
-						if (this.StandardToolTip != null)
+						if (this.toolTip != null)
 						{
-							this.StandardToolTip.Dispose();
-							this.StandardToolTip = null;
+							this.toolTip.Dispose();
+							this.toolTip = null;
 						}
 						if (this.myToolTip != null)
 						{
@@ -480,21 +480,21 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.myToolTip == null)
 						{
-							this.myToolTip = new ThemedToolTip();
+							this.myToolTip = new ToolTipWindow();
 						}
-						this.myToolTip.ToolTipDelay = toolTipDelay;
+						this.myToolTip.ShowTime = toolTipDelay;
 						this.myToolTip.ToolTipMousePos = new Size(0, 0);
 																												
-						this.myToolTip.Font = this.Font;
-						this.myToolTip.Show(tooltext,this);
+						this.myToolTip.TooltipFont = this.Font;
+						this.myToolTip.Display(tooltext,this);
 					}
 				}
-				else if (this.StandardToolTip == null)
+				else if (this.toolTip == null)
 				{
-					this.StandardToolTip = new ToolTip();
-					this.StandardToolTip.AutoPopDelay = toolTipDelay;
-					this.StandardToolTip.ShowAlways = true;
-					this.StandardToolTip.SetToolTip(this,tooltext);
+					this.toolTip = new ToolTip();
+					this.toolTip.AutoPopDelay = toolTipDelay;
+					this.toolTip.ShowAlways = true;
+					this.toolTip.SetToolTip(this,tooltext);
 				}
 			}
 		}

@@ -261,6 +261,7 @@ namespace Janus.Windows.TimeLine
         private string weekText;
         private int intervalSize;
         private bool acceptsTab;
+        private ToolTipWindow myToolTip;
         private BindingMemberInfo toolTipMember;
         private bool changingDataSource;
         private System.Data.DataTable internalDataTable;
