@@ -1869,16 +1869,19 @@ UPDATE tblRentRoll SET
 WHERE RentRollUC = @RentRollUC
 GO
 
+-- The rent roll row with its property's classification.
 CREATE PROCEDURE usp_GetRentRoll
 	@RentRollUC int
 AS
-SELECT * FROM tblRentRoll WHERE RentRollUC = @RentRollUC
+SELECT R.*, P.PropertyClassificationUC_FK FROM tblRentRoll R LEFT JOIN tblProperty P ON P.PropertyUC = R.RentRollPropertyUC_FK
+WHERE R.RentRollUC = @RentRollUC
 GO
 
 CREATE PROCEDURE usp_GetRentRollsOnProperty
 	@PropertyUC int
 AS
-SELECT * FROM tblRentRoll WHERE RentRollPropertyUC_FK = @PropertyUC ORDER BY RentRollUnitNumber, RentRollUC
+SELECT R.*, P.PropertyClassificationUC_FK FROM tblRentRoll R LEFT JOIN tblProperty P ON P.PropertyUC = R.RentRollPropertyUC_FK
+WHERE R.RentRollPropertyUC_FK = @PropertyUC ORDER BY R.RentRollUnitNumber, R.RentRollUC
 GO
 
 CREATE PROCEDURE usp_DeleteRentRoll
@@ -1933,6 +1936,7 @@ CREATE PROCEDURE usp_AddPropertyFinancial
 	@PropertyFinancialsLCSqFt varchar(20),
 	@PropertyFinancialsLCDollarsPerUnit varchar(20),
 	@PropertyFinancialsLCUnits varchar(20),
+	@PropertyFinancialsComments varchar(8000),
 	@PropertyFinancialsTITypeSelected int,
 	@PropertyFinancialsLCTypeSelected int,
 	@PropertyFinancialsDownPayment varchar(20),
@@ -1958,10 +1962,11 @@ INSERT INTO tblPropertyFinancials (PropertyFinancialsUC, PropertyFinancialsPrope
 	PropertyFinancialsROI_MonthlyPI, PropertyFinancialsTIDollars, PropertyFinancialsTIDollarsPerSqFt,
 	PropertyFinancialsTISqFt, PropertyFinancialsTIDollarsPerUnit, PropertyFinancialsTIUnits,
 	PropertyFinancialsLCDollars, PropertyFinancialsLCDollarsPerSqFt, PropertyFinancialsLCSqFt,
-	PropertyFinancialsLCDollarsPerUnit, PropertyFinancialsLCUnits, PropertyFinancialsTITypeSelected,
-	PropertyFinancialsLCTypeSelected, PropertyFinancialsDownPayment, PropertyFinancialsResTaxes,
-	PropertyFinancialsResInsurance, PropertyFinancialsDateTimeEntered, PropertyFinancialsWhoEnteredUserLogin_FK,
-	PropertyFinancialsDateTimeModified, PropertyFinancialsWhoModifiedUserLogin_FK)
+	PropertyFinancialsLCDollarsPerUnit, PropertyFinancialsLCUnits, PropertyFinancialsComments,
+	PropertyFinancialsTITypeSelected, PropertyFinancialsLCTypeSelected, PropertyFinancialsDownPayment,
+	PropertyFinancialsResTaxes, PropertyFinancialsResInsurance, PropertyFinancialsDateTimeEntered,
+	PropertyFinancialsWhoEnteredUserLogin_FK, PropertyFinancialsDateTimeModified,
+	PropertyFinancialsWhoModifiedUserLogin_FK)
 VALUES (@PropertyFinancialsUC, @PropertyFinancialsPropertyUC_FK, @PropertyFinancialsCalculatorType,
 	@PropertyFinancialsEffectiveGrossIncome, @PropertyFinancialsVacancyPercent, @PropertyFinancialsVacancyDollars,
 	@PropertyFinancialsReserveExpenses, @PropertyFinancialsLoanType, @PropertyFinancialsCapRate,
@@ -1976,9 +1981,9 @@ VALUES (@PropertyFinancialsUC, @PropertyFinancialsPropertyUC_FK, @PropertyFinanc
 	@PropertyFinancialsROI_MonthlyPI, @PropertyFinancialsTIDollars, @PropertyFinancialsTIDollarsPerSqFt,
 	@PropertyFinancialsTISqFt, @PropertyFinancialsTIDollarsPerUnit, @PropertyFinancialsTIUnits,
 	@PropertyFinancialsLCDollars, @PropertyFinancialsLCDollarsPerSqFt, @PropertyFinancialsLCSqFt,
-	@PropertyFinancialsLCDollarsPerUnit, @PropertyFinancialsLCUnits, @PropertyFinancialsTITypeSelected,
-	@PropertyFinancialsLCTypeSelected, @PropertyFinancialsDownPayment, @PropertyFinancialsResTaxes,
-	@PropertyFinancialsResInsurance, @PropertyFinancialsDateTimeEntered,
+	@PropertyFinancialsLCDollarsPerUnit, @PropertyFinancialsLCUnits, @PropertyFinancialsComments,
+	@PropertyFinancialsTITypeSelected, @PropertyFinancialsLCTypeSelected, @PropertyFinancialsDownPayment,
+	@PropertyFinancialsResTaxes, @PropertyFinancialsResInsurance, @PropertyFinancialsDateTimeEntered,
 	@PropertyFinancialsWhoEnteredUserLogin_FK, @PropertyFinancialsDateTimeModified,
 	@PropertyFinancialsWhoModifiedUserLogin_FK)
 GO
@@ -2026,6 +2031,7 @@ CREATE PROCEDURE usp_UpdatePropertyFinancial
 	@PropertyFinancialsLCSqFt varchar(20),
 	@PropertyFinancialsLCDollarsPerUnit varchar(20),
 	@PropertyFinancialsLCUnits varchar(20),
+	@PropertyFinancialsComments varchar(8000),
 	@PropertyFinancialsTITypeSelected int,
 	@PropertyFinancialsLCTypeSelected int,
 	@PropertyFinancialsDownPayment varchar(20),
@@ -2079,6 +2085,7 @@ UPDATE tblPropertyFinancials SET
 	PropertyFinancialsLCSqFt = @PropertyFinancialsLCSqFt,
 	PropertyFinancialsLCDollarsPerUnit = @PropertyFinancialsLCDollarsPerUnit,
 	PropertyFinancialsLCUnits = @PropertyFinancialsLCUnits,
+	PropertyFinancialsComments = @PropertyFinancialsComments,
 	PropertyFinancialsTITypeSelected = @PropertyFinancialsTITypeSelected,
 	PropertyFinancialsLCTypeSelected = @PropertyFinancialsLCTypeSelected,
 	PropertyFinancialsDownPayment = @PropertyFinancialsDownPayment,
