@@ -360,7 +360,7 @@ namespace Janus.Windows.TimeLine
 		/// Returns at once for None. The themed path runs only when a color table is given;
 		/// otherwise the classic painter draws borderStyle using the scroll bar style.
 		/// </summary>
-		internal void DrawBorder(Graphics graphics, Rectangle rectangle, TimeLineColors visualStyleCP, BorderStyle borderStyle)
+		internal void DrawBorder(Graphics graphics, Rectangle rectangle, HeaderPainter visualStyleCP, BorderStyle borderStyle)
 		{
 			if (borderStyle == BorderStyle.None)
 			{
@@ -370,7 +370,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (this.VisualStyleAreas.ControlBorderStyle == Janus.Windows.TimeLine.VisualStyle.Office2003 || this.VisualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003)
 				{
-					Pen cloPen = new Pen(visualStyleCP.ColorSchemeNormal_OuterBorder);
+					Pen cloPen = new Pen(visualStyleCP.borderColor);
 					rectangle = Utilities.DrawRectangleBorder(graphics, cloPen, rectangle);
 					cloPen.Dispose();
 					cloPen = null;
@@ -379,7 +379,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// Two nested rings are drawn: the back color outside, then a light line inside
 					// the rectangle returned by the first call.
-					rectangle = Utilities.DrawRectangleBorder(graphics, visualStyleCP.GetBackColorNormal(), rectangle);
+					rectangle = Utilities.DrawRectangleBorder(graphics, visualStyleCP.HeaderBorderPen, rectangle);
 					Utilities.DrawRectangleBorder(graphics, SystemPens.ControlLightLight, rectangle);
 				}
 			}

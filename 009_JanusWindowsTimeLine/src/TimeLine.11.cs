@@ -361,7 +361,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle visualStyle = this.GetVisualStyle(ThemedArea.GridLines);
 			if (areaIsThemed == true)
 			{
-				pen = dragHelper.GetPenColor(visualStyle);
+				pen = dragHelper.GetTabColorPen(visualStyle);
 			}
 			if (this.GridLineStyle == GridLineStyle.SmallDots)
 			{
@@ -510,7 +510,7 @@ namespace Janus.Windows.TimeLine
 				if (groupRowIsThemed)
 				{
 					VisualStyle visualStyleBottomLine = GetVisualStyle(ThemedArea.GroupRows);
-					Pen bottomLinePen = dragHelper.GetPenColor(visualStyleBottomLine);
+					Pen bottomLinePen = dragHelper.GetTabColorPen(visualStyleBottomLine);
 					g.DrawLine(bottomLinePen, ClientRectangle.Left, rowTop + 1, ClientRectangle.Width, rowTop + 1);
 					bottomLinePen.Dispose();
 					bottomLinePen = null;
@@ -537,7 +537,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle vsGroupRow = GetVisualStyle(ThemedArea.GroupRows);
 			if (groupRowIsThemed == true)
 			{
-				pen = dragHelper.GetPenColor(vsGroupRow);
+				pen = dragHelper.GetTabColorPen(vsGroupRow);
 			}
 			else if (hasBorder)
 			{
@@ -1221,7 +1221,7 @@ namespace Janus.Windows.TimeLine
 			Pen pen = null;
 			if (rowHeaderIsThemed)
 			{
-				pen = dragHelper.GetPenColor(visualStyle);
+				pen = dragHelper.GetTabColorPen(visualStyle);
 			}
 			else if (defaultRowHeaderStyle.BackColorGradient.IsEmpty == false)
 			{

@@ -723,7 +723,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.dragHelper.kz, this.dragHelper.kx, 0.75f), Utilities.BlendColors(dragHelper.kx, dragHelper.ky, .95f), 90f);
+					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.dragHelper.brightColor, this.dragHelper.lightColor, 0.75f), Utilities.BlendColors(dragHelper.lightColor, dragHelper.darkColor, .95f), 90f);
 				}
 				graphics.FillRectangle(ab, rectangle);
 				ab.Dispose();
@@ -820,7 +820,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					br = new LinearGradientBrush(rectangle, Utilities.BlendColors(SystemColors.Window, dragHelper.kx, .1f), SystemColors.Window, 90f);
+					br = new LinearGradientBrush(rectangle, Utilities.BlendColors(SystemColors.Window, dragHelper.lightColor, .1f), SystemColors.Window, 90f);
 				}
 			}
 			else

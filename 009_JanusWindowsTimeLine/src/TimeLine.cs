@@ -128,7 +128,7 @@ namespace Janus.Windows.TimeLine
         private bool dragging;
         private int dragStartX;
         private int dragStartY;
-        internal TimeLineColors dragHelper;
+        internal HeaderPainter dragHelper;
         private RowInfo dragTargetRow;
         private HoverTracker hoverTracker;
         private ToolTip toolTip;
