@@ -913,10 +913,10 @@ namespace Janus.Windows.Schedule
                         // altered by the handler through ProposedValue. Without a schedule the
                         // value is stored directly. Unlike Text, an occurrence is not turned into
                         // an exception here.
-                        if (this.Schedule.AllowAppointmentChange(AppointmentChange.Description))
+                        if (this.Schedule.CanChangeAppointment(AppointmentChange.Description))
                         {
                             AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this, AppointmentChange.Description, value);
-                            schedule.OnBeforeAppointmentChanges(e);
+                            schedule.FireAppointmentChanging(e);
                             if (!e.Cancel)
                             {
                                 value = (string)e.ProposedValue;
@@ -926,7 +926,7 @@ namespace Janus.Windows.Schedule
                                     InvalidateRectangle();
                                 else
                                     ValuesChanged();
-                                this.schedule.NotifyAppointmentChanges(this, AppointmentChange.Description);
+                                this.schedule.FireAppointmentChanged(this, AppointmentChange.Description);
                             }
                         }
 					}
@@ -975,7 +975,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (this.Schedule != null)
 					{
-                        if (this.Schedule.AllowAppointmentChange(AppointmentChange.Text))
+                        if (this.Schedule.CanChangeAppointment(AppointmentChange.Text))
                         {
                             if (this.recurrenceState == RecurrenceState.Occurrence)
                             {
@@ -984,7 +984,7 @@ namespace Janus.Windows.Schedule
                             }
 
                             AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this, AppointmentChange.Text, value);
-                            schedule.OnBeforeAppointmentChanges(e);
+                            schedule.FireAppointmentChanging(e);
                             if (!e.Cancel)
                             {
                                 value = (string)e.ProposedValue;
@@ -999,7 +999,7 @@ namespace Janus.Windows.Schedule
                                 if (recurrenceState == RecurrenceState.Master)
                                     schedule.reminderCollectionChanged = true;
 
-                                this.schedule.NotifyAppointmentChanges(this, AppointmentChange.Text);
+                                this.schedule.FireAppointmentChanged(this, AppointmentChange.Text);
                             }
                         }
 
@@ -1528,7 +1528,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (this.Schedule != null)
 					{
-                        if (!this.Schedule.AllowAppointmentChange(AppointmentChange.Owner))
+                        if (!this.Schedule.CanChangeAppointment(AppointmentChange.Owner))
                             return;
                     }
 
@@ -1565,13 +1565,13 @@ namespace Janus.Windows.Schedule
         internal void OnBeforeAppointmentChanges(AppointmentChangeCancelEventArgs e)
         {
             if (this.Schedule != null)
-                schedule.OnBeforeAppointmentChanges(e);
+                schedule.FireAppointmentChanging(e);
         }
 
         internal void NotifyAppointmentChanges(AppointmentChange change)
         {
             if (this.Schedule != null)
-                schedule.NotifyAppointmentChanges(this, change);
+                schedule.FireAppointmentChanged(this, change);
         }
 		
 		/// <summary>

@@ -94,7 +94,7 @@ namespace Janus.Windows.Schedule
 		private DataMemberMapping dataMemberMapping = DataMemberMapping.Custom;
 		internal int index = -1;
 		internal ScheduleFieldCollection collection = null;
-		private TypeCode typeCode = TypeCode.String;
+		internal TypeCode typeCode = TypeCode.String;
 		private Type type = null;
 		private string key = "";
 		private bool includeInCopy = false;
