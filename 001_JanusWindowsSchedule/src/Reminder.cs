@@ -12,6 +12,30 @@ namespace Janus.Windows.Schedule
     private bool snoozed;
     private TimeSpan snoozedInterval;
     private TimeSpan reminderInterval;
+    private string soundWavFile = string.Empty;
+
+    /// <summary>A new reminder of an appointment starts with the defaults its layout omits: off, 15 minutes ahead, 5 minute snooze.</summary>
+    internal Reminder(ScheduleAppointment appointment)
+    {
+      this.appointment = appointment;
+      this.reminderInterval = new TimeSpan(0, 15, 0);
+      this.snoozedInterval = new TimeSpan(0, 5, 0);
+      this.occurrence = true;
+      this.snoozedDateTime = DateTime.MaxValue;
+    }
+
+    /// <summary>The wave file played when the reminder is due; empty plays none.</summary>
+    public string SoundWavFile
+    {
+      get
+      {
+        return this.soundWavFile;
+      }
+      set
+      {
+        this.soundWavFile = value == null ? string.Empty : value;
+      }
+    }
 
     string IJanusXmlLayoutsSupport.Identifier
     {

@@ -207,7 +207,7 @@ namespace Janus.Windows.Schedule
                 info.AddValue("ImageIndex4", imageIndex4);
             if (prefix.Length > 0)
                 info.AddValue("Prefix", prefix);
-            if (reminder.ShouldSerialize())
+            if (reminder.HasChanges())
 				info.AddValue("Reminder", reminder);
 
 			if (this.allDayEvent)
@@ -280,7 +280,7 @@ namespace Janus.Windows.Schedule
 			newAppointment.imageIndex3 = this.imageIndex3;
 			newAppointment.imageIndex4 = this.imageIndex4;
 			newAppointment.text = this.text;
-            newAppointment.reminder = this.reminder.Clone();
+            newAppointment.reminder = this.reminder.CloneWithoutAppointment();
             // The cloned reminder must point back at the copy, otherwise enabling or firing it
             // would act on the source appointment.
             newAppointment.reminder.appointment = newAppointment;
@@ -320,7 +320,7 @@ namespace Janus.Windows.Schedule
 			newAppointment.imageIndex3 = this.imageIndex3;
 			newAppointment.imageIndex4 = this.imageIndex4;
 			newAppointment.text = this.text;
-            newAppointment.reminder = this.reminder.Clone();
+            newAppointment.reminder = this.reminder.CloneWithoutAppointment();
             newAppointment.reminder.appointment = newAppointment;
 
 			if (formatStyle != null)
@@ -545,7 +545,7 @@ namespace Janus.Windows.Schedule
 				return true;
 			if (prefix.Length > 0)
 				return true;
-			if (reminder.ShouldSerialize())
+			if (reminder.HasChanges())
 				return true;
 
 			return false;
