@@ -430,6 +430,46 @@ CREATE TABLE [dbo].[tblAddressBookPhoneNames] (
 )
 GO
 
+CREATE TABLE [dbo].[tblAdminCompanySettings] (
+	[LogoOnReports] bit NULL DEFAULT 0,
+	[PrivateContacts] bit NULL DEFAULT 0,
+	[PrivateProperties] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblAdminDealSettings] (
+	[FileNumberType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAdminDealStatusAndApprovalSettings] (
+	[BrokerageAutoStatusBidIncome] int NULL,
+	[BrokerageAutoStatusBidReceived] int NULL,
+	[BrokerageAutoStatusBidSelected] int NULL,
+	[FinancingAutoStatusQuoteIncome] int NULL,
+	[FinancingAutoStatusQuoteReceived] int NULL,
+	[FinancingAutoStatusQuoteSelected] int NULL,
+	[LeasingAutoStatusOfferReceived] int NULL,
+	[LeasingAutoStatusOfferSelected] int NULL,
+	[EnableDealApproval] bit NULL DEFAULT 0,
+	[HideUnapprovedDeals] bit NULL DEFAULT 0,
+	[ShowSetup] bit NULL DEFAULT 0,
+	[SendApprovalEmails] bit NULL DEFAULT 0,
+	[FinancingFirstStatus] int NULL,
+	[BrokerageFirstStatus] int NULL,
+	[LeasingFirstStatus] int NULL,
+	[EnableNewBidNotification] bit NULL DEFAULT 0,
+	[EnableChangeBidNotification] bit NULL DEFAULT 0,
+	[SendBidNotificationEmails] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblAdminDocumentSettings] (
+	[PromptToChooseLocation] bit NULL DEFAULT 0,
+	[LoadDocumentsGridBySearch] bit NULL DEFAULT 0
+)
+GO
+
 CREATE TABLE [dbo].[tblAdminEmailSettings] (
 	[SystemNotifications] int NULL,
 	[ExternalEmails] int NULL,
@@ -439,7 +479,8 @@ CREATE TABLE [dbo].[tblAdminEmailSettings] (
 	[RequiresAuthentication] bit NULL DEFAULT 0,
 	[UserName] varchar(100) NULL,
 	[UserPassword] varchar(100) NULL,
-	[ExternalUserEmailLogin] int NULL
+	[ExternalUserEmailLogin] int NULL,
+	[SSL] bit NULL DEFAULT 0
 )
 GO
 
@@ -447,6 +488,12 @@ CREATE TABLE [dbo].[tblAdminOptions] (
 	[AdminOptionUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
 	[AdminOptionName] varchar(255) NULL,
 	[AdminOptionLevel] varchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAdminPropertySettings] (
+	[PropertyUnitsVisibleOnMainScreen] bit NULL DEFAULT 0,
+	[AddRentRollTenantToAddressBook] bit NULL DEFAULT 0
 )
 GO
 
@@ -1138,7 +1185,8 @@ GO
 CREATE TABLE [dbo].[tblExcelImportMapEntries] (
 	[ExcelImportMapEntryUC] int NOT NULL PRIMARY KEY,
 	[ExcelImportMapExcelColumnName] varchar(4000) NULL,
-	[ExcelImportMapExcelSRFieldName] varchar(4000) NULL
+	[ExcelImportMapExcelSRFieldName] varchar(4000) NULL,
+	[ExcelImportMapUC_FK] int NULL
 )
 GO
 
@@ -1270,7 +1318,8 @@ CREATE TABLE [dbo].[tblLicense] (
 	[DemoDays] int NULL,
 	[DemoFirstUsed] datetime NULL,
 	[DemoLastUsed] datetime NULL,
-	[DemoExpirationDate] datetime NULL
+	[DemoExpirationDate] datetime NULL,
+	[CustomerID] varchar(50) NULL
 )
 GO
 
@@ -1397,6 +1446,21 @@ CREATE TABLE [dbo].[tblOutlookCategoriesMap] (
 )
 GO
 
+CREATE TABLE [dbo].[tblPDACustomMap] (
+	[PDAUserUC_FK] int NULL,
+	[PDAFieldUC_FK] int NULL,
+	[SRFieldUC_FK] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPDAPriority] (
+	[PDAUserUC_FK] int NULL,
+	[Process] varchar(50) NULL,
+	[Priority] int NULL,
+	[FieldUC_FK] varchar(50) NULL
+)
+GO
+
 CREATE TABLE [dbo].[tblPDAUsers] (
 	[PDAUserUC] int NOT NULL PRIMARY KEY,
 	[UserID_FK] varchar(50) NULL,
@@ -1412,7 +1476,8 @@ CREATE TABLE [dbo].[tblPDAUsers] (
 	[OtherSyncTodos] bit NULL DEFAULT 0,
 	[OtherSyncContacts] bit NULL DEFAULT 0,
 	[OtherSyncAppointments] bit NULL DEFAULT 0,
-	[PDAUserName] varchar(255) NULL
+	[PDAUserName] varchar(255) NULL,
+	[UserRanInstall] bit NULL DEFAULT 0
 )
 GO
 
@@ -1813,7 +1878,8 @@ CREATE TABLE [dbo].[tblReportCriteria] (
 	[ReportCurrentStatusChangedToDate] datetime NULL,
 	[ReportSelectedUsers] varchar(500) NULL,
 	[ReportContactGroupToPrint] int NULL,
-	[ReportSeparateSheets] bit NULL DEFAULT 0
+	[ReportSeparateSheets] bit NULL DEFAULT 0,
+	[ReportMode] int NULL
 )
 GO
 
@@ -1841,6 +1907,13 @@ CREATE TABLE [dbo].[tblSRImportUCMaps] (
 	[TableUC_FK] int NULL,
 	[OldRecordUC_FK] int NULL,
 	[NewRecordUC_FK] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSessions] (
+	[SessionID] datetime NULL,
+	[ComputerName] varchar(100) NULL,
+	[UserID] varchar(50) NULL
 )
 GO
 
@@ -1960,6 +2033,13 @@ CREATE TABLE [dbo].[tblToDoItems] (
 )
 GO
 
+CREATE TABLE [dbo].[tblUserOptions] (
+	[UserID_FK] varchar(50) NULL,
+	[UserOptionsUC_FK] int NULL,
+	[UserOptionsValue] varchar(2000) NULL
+)
+GO
+
 CREATE TABLE [dbo].[tblUserSecurity] (
 	[UserID] varchar(50) NOT NULL PRIMARY KEY,
 	[Password] varchar(8000) NULL,
@@ -1973,7 +2053,8 @@ CREATE TABLE [dbo].[tblUserSecurity] (
 	[EmailPassword] varchar(100) NULL,
 	[Description] varchar(100) NULL,
 	[Deleted] bit NULL DEFAULT 0,
-	[IndividualLicenseKey] varchar(255) NULL
+	[IndividualLicenseKey] varchar(255) NULL,
+	[TempTeamUC] int NULL
 )
 GO
 
