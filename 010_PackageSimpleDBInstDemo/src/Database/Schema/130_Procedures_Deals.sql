@@ -1746,7 +1746,7 @@ CREATE PROCEDURE usp_GetExpenseDetail_Crosstab
 	@MaxYear varchar(4)
 AS
 SET NOCOUNT ON
-DECLARE @sql varchar(8000), @year int, @y varchar(4)
+DECLARE @sql nvarchar(max), @year int, @y varchar(4)
 SET @sql = 'SELECT E.*'
 SET @year = CAST(@MinYear AS int)
 WHILE @year <= CAST(@MaxYear AS int)
@@ -1757,8 +1757,8 @@ BEGIN
 			+ ' AND X.PropExpenseDetailYear = ''' + @y + ''') AS [' + @y + ']'
 	SET @year = @year + 1
 END
-SET @sql = @sql + ' FROM tblPropertyExpenses E WHERE E.PropExpensePropertyUC_FK = ' + CAST(@PropertyUC AS varchar(20)) + ' ORDER BY E.PropExpenseName'
-EXEC (@sql)
+SET @sql = @sql + ' FROM tblPropertyExpenses E WHERE E.PropExpensePropertyUC_FK = @PropertyUC ORDER BY E.PropExpenseName'
+EXEC sp_executesql @sql, N'@PropertyUC int', @PropertyUC = @PropertyUC
 GO
 
 CREATE PROCEDURE usp_DeleteExpenses
