@@ -585,7 +585,7 @@ namespace Janus.Windows.TimeLine
 				if (this.selectedItems[i].GroupRow != null)
 				{
 					groupRow = this.selectedItems[i].GroupRow;
-					if (groupRow.a().a().a().a() == null)
+					if (groupRow.GetGroupDescriptorNode().ParentNode.Children.Group == null)
 					{
 						break;
 					}
@@ -599,13 +599,13 @@ namespace Janus.Windows.TimeLine
 			{
 				// When that chain ends in null, the node's own children are searched. Otherwise
 				// rowCache is searched for entries where a(currentItem) is true.
-				if (groupRow.a().a().a().a() == null)
+				if (groupRow.GetGroupDescriptorNode().ParentNode.Children.Group == null)
 				{
-					items = groupRow.a().a().a();
+					items = groupRow.GetGroupDescriptorNode().ParentNode.Children;
 				}
 				else
 				{
-					currentItem = groupRow.a().a();
+					currentItem = groupRow.GetGroupDescriptorNode().ParentNode;
 					items = this.rowCache;
 				}
 			}
@@ -679,7 +679,7 @@ namespace Janus.Windows.TimeLine
 
 			if (searchArea != null && searchArea.a() != null)
 			{
-				if (searchArea.Node.a().a() == null)
+				if (searchArea.Node.Children.Group == null)
 				{
 					items = searchArea.Node.Children;
 				}
@@ -772,7 +772,7 @@ namespace Janus.Windows.TimeLine
 
 			if (searchArea != null && searchArea.a() != null)
 			{
-				if (searchArea.Node.a().a() == null)
+				if (searchArea.Node.Children.Group == null)
 				{
 					items = searchArea.Node.Children;
 				}
@@ -1053,7 +1053,7 @@ namespace Janus.Windows.TimeLine
 				if (this.selectedItems[i].GroupRow != null)
 				{
 					groupRow = this.selectedItems[i].GroupRow;
-					if (groupRow.a().a().a().a() == null)
+					if (groupRow.GetGroupDescriptorNode().ParentNode.Children.Group == null)
 					{
 						break;
 					}
@@ -1066,13 +1066,13 @@ namespace Janus.Windows.TimeLine
 			RowNode nextItem = null;
 			if (groupRow != null)
 			{
-				if (groupRow.a().a().a().a() == null)
+				if (groupRow.GetGroupDescriptorNode().ParentNode.Children.Group == null)
 				{
-					items = groupRow.a().a().a();
+					items = groupRow.GetGroupDescriptorNode().ParentNode.Children;
 				}
 				else
 				{
-					currentItem = groupRow.a().a();
+					currentItem = groupRow.GetGroupDescriptorNode().ParentNode;
 					items = this.rowCache;
 				}
 			}

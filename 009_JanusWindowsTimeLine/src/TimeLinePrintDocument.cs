@@ -812,7 +812,7 @@ namespace Janus.Windows.TimeLine
                         lastLevel = row.Node.Group.Index;
                         // Items under a leaf group are listed and tagged with the current printed
                         // row count.
-                        if (row.Node.a().a() == null && (expanded || printCollapsedRows))
+                        if (row.Node.Children.Group == null && (expanded || printCollapsedRows))
                         {
                             foreach (Janus.Windows.TimeLine.Internal.RowNode item in row.Node.Children)
                             {
@@ -850,7 +850,7 @@ namespace Janus.Windows.TimeLine
         {
             if (nodes.Group == null)
             {
-                if (parent.Node.a() != null)
+                if (parent.Node.Group != null)
                 {
                     AddItemRows(nodes, g, parent, parent.Node.Group.Index);
                     return;
@@ -1695,7 +1695,7 @@ namespace Janus.Windows.TimeLine
                 System.Drawing.Rectangle indentBounds = new Rectangle(area.Left, rowBounds.Top, left, rowHeight);
                 System.Drawing.Rectangle fillBounds = indentBounds;
                 fillBounds.Width = area.Width;
-                TimeLineGroup parentGroup = row.Node.a().a();
+                TimeLineGroup parentGroup = row.Node.Children.Group;
                 TimeLineFormatStyle parentStyle = groupStyle;
                 if (!parentGroup.FormatStyle.HasResourceValues())
                 {
