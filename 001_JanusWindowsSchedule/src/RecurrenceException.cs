@@ -62,6 +62,18 @@ namespace Janus.Windows.Schedule
         private ScheduleAppointment appointment = null;
         private DateTime originalDate = DateTime.MinValue;
         internal bool deleted = false;
+        // Cleared while the exception's stored values are read from an appointment's recurrence info.
+        internal bool refresh = true;
+        // The occurrence's reminder was turned off when the exception was made.
+        internal bool disableReminder = false;
+
+        /// <summary>The exception written as an XML layout string, as the appointment's RecurrencePatternInfo gives it.</summary>
+        internal string ToXmlString()
+        {
+            PropertyValue value = new PropertyValue("RecurrenceException", this);
+            JanusLayoutWriter info = new JanusLayoutWriter(value, true);
+            return info.ToString();
+        }
         internal RecurrenceException()
         {
         }

@@ -574,7 +574,7 @@ namespace Janus.Windows.Schedule
 					// The schedule is told to recompute the master appointment's next occurrence
 					// whenever the date changes.
 					if(Schedule != null)
-						Schedule.InitNextAppointment(MasterAppointment );
+						Schedule.TriggerReminder(MasterAppointment );
 				}
 			}
 		}

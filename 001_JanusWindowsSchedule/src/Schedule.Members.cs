@@ -117,6 +117,120 @@ namespace Janus.Windows.Schedule
 			this.Invalidate();
 		}
 
+		private bool disableReminderOnOccurrenceException;
+
+		/// <summary>When set, an occurrence made an exception by an edit gets its reminder turned off.</summary>
+		internal bool DisableReminderOnOccurrenceException
+		{
+			get { return this.disableReminderOnOccurrenceException; }
+			set { this.disableReminderOnOccurrenceException = value; }
+		}
+
+		/// <summary>An occurrence became an exception or lost one: the pattern's occurrences are laid out again.</summary>
+		internal void RefreshMasterAppointmentLayout(ScheduleAppointment appointment)
+		{
+			this.NotifyAppointmentsChanged();
+		}
+
+		internal void RefreshOccurrenceLayout(ScheduleAppointment appointment)
+		{
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>An exception's appointment takes the place of its occurrence, which is laid out no more.</summary>
+		internal void RemoveOccurrenceInLayout(ScheduleAppointment appointment)
+		{
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>The occurrences of every recurring appointment are made again.</summary>
+		internal void RefreshRecurrences()
+		{
+			this.recurrenceAppointments.Refresh();
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>
+		/// Keeps the list of recurring (master) appointments in step with an appointment's
+		/// recurrence state.
+		/// </summary>
+		internal void RefreshOccurrenceState(ScheduleAppointment appointment, bool updateLayout)
+		{
+			if (appointment.recurrenceState == RecurrenceState.Master)
+			{
+				if (!this.recurrenceAppointments.Contains(appointment))
+					this.recurrenceAppointments.Add(appointment);
+			}
+			else if (this.recurrenceAppointments.Contains(appointment))
+				this.recurrenceAppointments.Remove(appointment);
+			if (updateLayout)
+				this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>The appointment of a removed exception leaves the Schedule; its occurrence shows again.</summary>
+		internal void RemoveRecurrenceAppointment(ScheduleAppointment appointment)
+		{
+			if (appointment != null && this.appointments.Contains(appointment))
+				this.appointments.Remove(appointment);
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>
+		/// Deleting an occurrence or an exception keeps the series: the date gets a deleted
+		/// exception, so no occurrence is made for it any more.
+		/// </summary>
+		internal void DeleteOccurrence(ScheduleAppointment appointment)
+		{
+			if (appointment.recurrenceState == RecurrenceState.Occurrence && !appointment.CreateException())
+				return;
+			if (appointment.Exception != null)
+				appointment.Exception.deleted = true;
+			if (this.selectedAppointments.Contains(appointment))
+				this.selectedAppointments.Remove(appointment);
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>
+		/// An exception's appointment that is removed from its collection marks its date deleted;
+		/// true lets the collection remove it.
+		/// </summary>
+		internal bool RemoveOccurance(ScheduleAppointment appointment)
+		{
+			if (appointment.Exception != null)
+				appointment.Exception.deleted = true;
+			this.NotifyAppointmentsChanged();
+			return true;
+		}
+
+		internal void SelectAppointment(ScheduleAppointment appointment)
+		{
+			this.selectedAppointments.Add(appointment);
+		}
+
+		internal void UnselectAppointment(ScheduleAppointment appointment)
+		{
+			this.selectedAppointments.Remove(appointment);
+		}
+
+		/// <summary>
+		/// The selection changed (null arguments: the selection list itself was edited): the
+		/// current appointment follows it.
+		/// </summary>
+		internal void SelectAppointments(ScheduleAppointment[] added, ScheduleAppointment[] removed, EditType editType)
+		{
+			if (this.currentAppointment != null && !this.selectedAppointments.Contains(this.currentAppointment))
+				this.currentAppointment = null;
+			if (this.currentAppointment == null && this.selectedAppointments.Count > 0)
+				this.currentAppointment = this.selectedAppointments[this.selectedAppointments.Count - 1];
+		}
+
+		/// <summary>Tells the selection change and repaints the selection.</summary>
+		internal void RefreshSelectedAppointments()
+		{
+			this.FireSelectedAppointmentsChanged();
+			this.Invalidate();
+		}
+
 		/// <summary>The right edge of the area the Schedule draws in.</summary>
 		internal int GetClientRight()
 		{

@@ -254,7 +254,7 @@ namespace Janus.Windows.Schedule
                 }
 
 				if (this.Schedule != null)
-					this.Schedule.PostSerializeAppointment(info, this);
+					this.Schedule.WhenAddingAppointment(info, this);
 			}
 		}
 
@@ -451,7 +451,7 @@ namespace Janus.Windows.Schedule
             if (Schedule != null)
             {
                 if (addReminder && this.Reminder != null && this.Reminder.Enabled)
-                    this.Schedule.AddReminder(this);
+                    this.Schedule.TriggerReminder(this);
 
                 if (this.recurrenceState == RecurrenceState.Occurrence)
                 {
@@ -598,7 +598,7 @@ namespace Janus.Windows.Schedule
 				switch (this.recurrenceState)
 				{
 					case RecurrenceState.Master:
-						return this.RecurrencePattern.ToXmlString();
+						return this.RecurrencePattern.RecurrencePatternSerialized();
 					case RecurrenceState.Exception:
 						if (this.exception != null)
 							return exception.ToXmlString();
@@ -618,7 +618,7 @@ namespace Janus.Windows.Schedule
 				if (pv != null)
 				{
 					RecurrencePattern pattern = new RecurrencePattern();
-					pattern.parent = this;
+					pattern.masterAppointment = this;
 					pv.DeserializeObject(pattern);
 					this.RecurrencePattern = pattern;
 					return;
@@ -717,8 +717,8 @@ namespace Janus.Windows.Schedule
                         if (recurrencePattern.PatternStartDate == DateTime.MinValue)
                             recurrencePattern.PatternStartDate = this.StartTime.Date;
 
-                        if (recurrencePattern.DayOfWeek == JanusDayOfWeek.None)
-                            recurrencePattern.DayOfWeek = JNSAD.GetJanusDayOfWeek(this.StartTime.Date.DayOfWeek);
+                        if (recurrencePattern.DayOfWeek == ScheduleDayOfWeek.None)
+                            recurrencePattern.DayOfWeek = JNSAD.a(this.StartTime.Date.DayOfWeek);
 
                         if (recurrencePattern.StartTime == TimeSpan.Zero && recurrencePattern.EndTime == TimeSpan.Zero)
                         {
@@ -730,7 +730,7 @@ namespace Janus.Windows.Schedule
                             recurrencePattern.EndEdit();
                         }
 
-                        recurrencePattern.parent = this;
+                        recurrencePattern.masterAppointment = this;
                     }
 
                     this.RefreshOccurrenceState();
@@ -1767,7 +1767,7 @@ namespace Janus.Windows.Schedule
 				{
 					this.exception = recurrenceException;
 					this.RecurrencePattern.Exceptions.Add(this.exception);
-					cancel = this.Schedule.NotifyExceptionCreated(this, true);
+					cancel = this.Schedule.CreateRecurrenceException(this, true);
 				}
 
 				if (cancel == false)
