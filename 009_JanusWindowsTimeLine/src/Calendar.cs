@@ -911,7 +911,7 @@ namespace Janus.Windows.TimeLine
 
 				// The themed state is recomputed on every paint. Its setter recomputes layout only
 				// when the value actually changes.
-				if (this.ThemeEnabled && JNSV.a(CurrentVisualStyle == VisualStyle.Office2003))
+				if (this.ThemeEnabled && ThemeRenderer.IsThemed(CurrentVisualStyle == VisualStyle.Office2003))
 				{
 					this.IsThemed = true;
 				}
@@ -1050,9 +1050,9 @@ namespace Janus.Windows.TimeLine
 
 				if (!this.indexTodayText.ja.IsEmpty)
 				{
-					if (this.ThemeEnabled && JNSV.a(CurrentVisualStyle == VisualStyle.Office2003))
+					if (this.ThemeEnabled && ThemeRenderer.IsThemed(CurrentVisualStyle == VisualStyle.Office2003))
 					{
-						JNSV.a(g, indexTodayText.ja, this.HeaderFont, todayText, indexTodayText.b(), indexTodayText.a());
+						ThemeRenderer.DrawThemedTextBox(g, indexTodayText.ja, this.HeaderFont, todayText, indexTodayText.b(), indexTodayText.a());
 					}
 					else
 					{
@@ -1103,9 +1103,9 @@ namespace Janus.Windows.TimeLine
 
 				if (!indexClearText.ja.IsEmpty)
 				{
-					if (ThemeEnabled && JNSV.a(CurrentVisualStyle == VisualStyle.Office2003))
+					if (ThemeEnabled && ThemeRenderer.IsThemed(CurrentVisualStyle == VisualStyle.Office2003))
 					{
-						if (!JNSV.a(g, this.indexClearText.ja, this.HeaderFont, this.clearText, indexClearText.b(), indexClearText.a()))
+						if (!ThemeRenderer.DrawThemedTextBox(g, this.indexClearText.ja, this.HeaderFont, this.clearText, indexClearText.b(), indexClearText.a()))
 						{
 							indexClearText.a(g, clearText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
 						}

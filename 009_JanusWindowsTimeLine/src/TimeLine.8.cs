@@ -1309,7 +1309,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// dragHelper is built here and released by ReleaseThemeResources at the end of each
 				// completed paint, so it is rebuilt on every paint.
-				if ((this.ThemedAreas != ThemedArea.None) && JNSV.a(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003))
+				if ((this.ThemedAreas != ThemedArea.None) && ThemeRenderer.IsThemed(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003))
 				{
 					this.IsThemed = true;
 					// The strings used for GetManifestResourceStream are CaseSensitive!

@@ -872,8 +872,8 @@ namespace Janus.Windows.TimeLine
 
 		JanusCompareTarget IJanusField.CompareTarget
 		{
-			get { return JNSP.ConvertToJanusCompareTarget(compareTarget); }
-			set { CompareTarget = JNSP.ConvertToTimeLineCompareTarget(value); }
+			get { return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(compareTarget); }
+			set { CompareTarget = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value); }
 		}
 
 		System.Drawing.Image IJanusField.Image
@@ -890,14 +890,14 @@ namespace Janus.Windows.TimeLine
 
 		JanusFormatMode IJanusField.DefaultGroupFormatMode
 		{
-			get { return JNSP.ConvertToJanusFormatMode(defaultGroupFormatMode); }
-			set { DefaultGroupFormatMode = JNSP.ConvertToFormatMode(value); }
+			get { return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(defaultGroupFormatMode); }
+			set { DefaultGroupFormatMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value); }
 		}
 
 		JanusGroupInterval IJanusField.DefaultGroupInterval
 		{
-			get { return JNSP.ConvertToJanusGroupInterval(DefaultGroupInterval); }
-			set { DefaultGroupInterval = JNSP.ConvertToGroupInterval(value); }
+			get { return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(DefaultGroupInterval); }
+			set { DefaultGroupInterval = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value); }
 		}
 
 		string IJanusField.DisplayName

@@ -668,11 +668,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return JNSP.ConvertToJanusConditionOperator(this.innerConditionOperator);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.innerConditionOperator);
             }
             set
             {
-                this.ConditionOperator = JNSP.ConvertFromJanusConditionOperator(value);
+                this.ConditionOperator = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 

@@ -310,8 +310,8 @@ namespace Janus.Windows.TimeLine
 
 		Janus.Windows.Common.JanusAggregateFunction IJanusGroupHeaderTotal.AggregateFunction
 		{
-			get { return Internal.JNSP.a(AggregateFunction); }
-			set { AggregateFunction = Internal.JNSP.a(value); }
+			get { return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(AggregateFunction); }
+			set { AggregateFunction = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value); }
 		}
 
 		string IJanusGroupHeaderTotal.FormatString
@@ -322,8 +322,8 @@ namespace Janus.Windows.TimeLine
 
 		Janus.Windows.Common.JanusFormatMode IJanusGroupHeaderTotal.FormatMode
 		{
-			get { return Internal.JNSP.a(TotalFormatMode); }
-			set { TotalFormatMode = Internal.JNSP.a(value); }
+			get { return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(TotalFormatMode); }
+			set { TotalFormatMode = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value); }
 		}
 
 		string IJanusGroupHeaderTotal.Prefix

@@ -422,7 +422,7 @@ namespace Janus.Windows.TimeLine
 			{
 
 				if (topicBreak.ThemedAreas != ThemedAreas.None 
-					&& JNSV.a(topicBreak.VisualStyle == VisualStyle.Office2003))
+					&& ThemeRenderer.IsThemed(topicBreak.VisualStyle == VisualStyle.Office2003))
 				{
 					HeaderPainter uiHelpers = new HeaderPainter(null, null, SystemColors.ControlText);
 					washColor = uiHelpers.kw;
