@@ -88,7 +88,11 @@ namespace Janus.Windows.Schedule
 		public int Width;
 		public Color LeftMarginColor = Color.Empty;
 		public bool MouseDownHoverActive;
-		public bool Visible = true;		
+		public bool Visible = true;
+		// Set by the print document: the printed day column the box stands in and whether it goes
+		// on from an earlier one.
+		public int DayIndex;
+		public bool IsContinued;		
 		internal int appointmentHeight = 0;
 		private ScheduleAppointmentOwner owner = null;
 		private int rowsPerHour = 0;		

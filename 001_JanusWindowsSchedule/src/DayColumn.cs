@@ -38,7 +38,11 @@ namespace Janus.Windows.Schedule
 		}
 		internal Rectangle rz { get { return this.solteza_vBounds; } }
 		internal Rectangle canvas { get { return this.solteza_vBounds; } }
-		internal Rectangle CellBounds { get { return this.solteza_vBounds; } }
+		internal Rectangle CellBounds
+		{
+			get { return this.solteza_vBounds; }
+			set { this.solteza_vBounds = value; }
+		}
 		internal Rectangle PartitionRectangle { get { return this.solteza_vBounds; } }
 
 		/// <summary>The position its collection gave it when it was added.</summary>

@@ -1615,10 +1615,10 @@ namespace Janus.Windows.Schedule
 		/// a multi-day appointment the flag also goes on each following column, up to the
 		/// appointment end or the last column. null is returned in that case.
 		/// </summary>
-		private AppointmentBox CreateAppointmentBox(int left, int top, DayColumn day, ScheduleAppointment app, Font font, bool singleDay)
+		private AppointmentRenderer CreateAppointmentBox(int left, int top, DayColumn day, ScheduleAppointment app, Font font, bool singleDay)
 		{
 			top = this.FindFreeTop(left + 5, top);
-			AppointmentBox box = null;
+			AppointmentRenderer box = null;
 			DateTime date = day.GetDate();
 			int index;
 			if(top + rowHeight > day.CellBounds.Bottom - 1)
@@ -1648,14 +1648,14 @@ namespace Janus.Windows.Schedule
 				}
 				return box;
 			}
-			box = new AppointmentBox(app, rowHeight, (int)interval, false, schedule.View, day.GetDate(), schedule);
-			box.Font = font;
-			box.Top = top;
-			box.ShowTimeAsClocks = schedule.ShowTimeAsClocks;
+			box = new AppointmentRenderer(app, rowHeight, (int)interval, false, schedule.View, day.GetDate(), schedule);
+			box.TextFont = font;
+			box.Bounds.Y = top;
+			box.ShowClock = schedule.ShowTimeAsClocks;
 			if((int)app.Duration.TotalDays >= 1)
-				box.IsMultiDay = true;
+				box.AllDay = true;
 			else
-				box.IsMultiDay = false;
+				box.AllDay = false;
 			displayedAppointments.Add(box);
 			return box;
 		}
@@ -1666,7 +1666,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private int FindFreeTop(int x, int y)
 		{
-			foreach(AppointmentBox box in displayedAppointments)
+			foreach(AppointmentRenderer box in displayedAppointments)
 			{
 				if(box.Bounds.Contains(x, y + 1))
 				{
@@ -2311,7 +2311,7 @@ namespace Janus.Windows.Schedule
 
 		private int FindFreeAllDayTop(int x, int y)
 		{
-			foreach(AppointmentBox box in allDayAppointments)
+			foreach(AppointmentRenderer box in allDayAppointments)
 			{
 				if(box.Bounds.Contains(x, y))
 				{
@@ -2327,17 +2327,17 @@ namespace Janus.Windows.Schedule
 		/// following day gets a new box through a recursive call, until the last displayed date or
 		/// the appointment's last date. In PagePerDay mode only limitDay is considered.
 		/// </summary>
-		private void LayoutAllDayAppointment(AppointmentBox box, DateTime start, DayColumn limitDay)
+		private void LayoutAllDayAppointment(AppointmentRenderer box, DateTime start, DayColumn limitDay)
 		{
 			int columnWidth = weekDayWidth;
 			int width = 0;
 			int left = timeNavigatorLeft + 5;
-			ScheduleAppointment app = box.GetAppointment();
+			ScheduleAppointment app = box.Appointment;
 			DateTime end = app.EndTime;
 			bool startsHere = false;
 			bool endsHere = false;
 			DateTime date;
-			AppointmentBox nextBox;
+			AppointmentRenderer nextBox;
 			foreach(DayColumn day in schedule.Days)
 			{
 				if(this.DayViewPrintMode != DayViewPrintMode.PagePerDay || limitDay == null || day == limitDay)
@@ -2491,11 +2491,11 @@ namespace Janus.Windows.Schedule
 		}
 		#endregion
 
-		private void DrawAppointmentBox(Graphics g, AppointmentBox box, Rectangle bounds)
+		private void DrawAppointmentBox(Graphics g, AppointmentRenderer box, Rectangle bounds)
 		{
 			Rectangle textRect = bounds;
-			if(box.IsMultiDay)
-				textRect = this.DrawContinuationBorders(g, box.IsStartVisible(), box.IsEndVisible(), bounds);
+			if(box.AllDay)
+				textRect = this.DrawContinuationBorders(g, box.HasLeftBound, box.HasRightBound, bounds);
 			Region clipRegion = null;
 			ScheduleFormatStyle baseStyle = null;
 			ScheduleFormatStyle appStyle = null;
@@ -2505,15 +2505,15 @@ namespace Janus.Windows.Schedule
 			format.FormatFlags = StringFormatFlags.NoWrap;
 			format.Trimming = StringTrimming.EllipsisCharacter;
 			baseStyle = new ScheduleFormatStyle(schedule.AppointmentsFormatStyle);
-			appStyle = baseStyle.Intersect(box.GetAppointment().FormatStyle);
-			int imageIndex1 = box.GetAppointment().ImageIndex1;
-			int imageIndex2 = box.GetAppointment().ImageIndex2;
-			int imageIndex3 = box.GetAppointment().ImageIndex3;
-			int imageIndex4 = box.GetAppointment().ImageIndex4;
+			appStyle = baseStyle.Intersect(box.Appointment.FormatStyle);
+			int imageIndex1 = box.Appointment.ImageIndex1;
+			int imageIndex2 = box.Appointment.ImageIndex2;
+			int imageIndex3 = box.Appointment.ImageIndex3;
+			int imageIndex4 = box.Appointment.ImageIndex4;
 			Brush backBrush;
 			foreach(ScheduleFormatCondition condition in schedule.FormatConditions)
 			{
-				if(condition.Enabled && condition.Evaluate(box.GetAppointment()))
+				if(condition.Enabled && condition.Evaluate(box.Appointment))
 				{
 					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)
@@ -2528,7 +2528,7 @@ namespace Janus.Windows.Schedule
 			}
 			if(grayShading)
 			{
-				backBrush = box.GetBackBrush(appStyle, textRect);
+				backBrush = box.GetBackgroundBrush(appStyle, textRect);
 				if(backBrush != null)
 					g.FillRectangle(backBrush, textRect);
 			}
@@ -2536,28 +2536,28 @@ namespace Janus.Windows.Schedule
 				g.FillRectangle(appBrush, textRect);
 
 			Rectangle clockRect;
-			if(box.IsMultiDay)
+			if(box.AllDay)
 			{
 				if(schedule.ClockStyle != ClockStyle.None)
 				{
-					if(box.IsStartVisible())
+					if(box.HasLeftBound)
 					{
-						this.DrawClock(g, false, box.GetAppointment(), bounds);
+						this.DrawClock(g, false, box.Appointment, bounds);
 						textRect.X += 15;
 						textRect.Width -= 15;
 					}
-					if(box.IsEndVisible())
+					if(box.HasRightBound)
 					{
-						this.DrawClock(g, true, box.GetAppointment(), bounds);
+						this.DrawClock(g, true, box.Appointment, bounds);
 						textRect.Width -= 15;
 					}
 				}
 			}
-			else if(box.ShowTimeAsClocks)
+			else if(box.ShowClock)
 			{
 				if(schedule.ClockStyle != ClockStyle.None)
 				{
-					clockRect = this.DrawClocks(g, box.GetAppointment(), bounds);
+					clockRect = this.DrawClocks(g, box.Appointment, bounds);
 					textRect.X = clockRect.Right + 2;
 					textRect.Width -= clockRect.Width + 5;
 					format.Alignment = StringAlignment.Near;
@@ -2565,32 +2565,32 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				textRect = box.DrawTimeText(g, textRect, appStyle);
+				textRect = box.DrawStartTime(g, textRect, appStyle);
 				format.Alignment = StringAlignment.Near;
 			}
 			Region oldClip = g.Clip;
 			int imagesLeft;
-			if(box.HasImages(imageIndex1, imageIndex2, imageIndex3, imageIndex4))
+			if(box.HasIcons(imageIndex1, imageIndex2, imageIndex3, imageIndex4))
 			{
 				imagesLeft = textRect.Left;
 				clipRegion = new Region(textRect);
 				g.Clip = clipRegion;
-				box.DrawImages(g, textRect.Width, textRect.Left, textRect.Top, textRect.Height, box.GetAppointment(), imageIndex1, imageIndex2, imageIndex3, imageIndex4, false);
-				textRect.X = box.ImagesRight;
+				box.DrawIcons(g, textRect.Width, textRect.Left, textRect.Top, textRect.Height, box.Appointment, imageIndex1, imageIndex2, imageIndex3, imageIndex4, false);
+				textRect.X = box.textLeft;
 				textRect.Width -= textRect.X - imagesLeft;
 				format.Alignment = StringAlignment.Near;
 			}
 			string text = "";
-			if(box.GetAppointment().Prefix != "")
-				text = string.Concat(box.GetAppointment().Prefix, global::b.a("ᒉ"), box.GetAppointment().Text);
+			if(box.Appointment.Prefix != "")
+				text = string.Concat(box.Appointment.Prefix, global::b.a("ᒉ"), box.Appointment.Text);
 			else if(schedule.AppointmentsPrefix != "")
-				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.Appointment.Text);
 			else
-				text = box.GetAppointment().Text;
+				text = box.Appointment.Text;
 			Brush textBrush;
 			if(text.Length > 0)
 			{
-				if(box.GetAppointment().Duration.TotalDays >= 1)
+				if(box.Appointment.Duration.TotalDays >= 1)
 					format.Alignment = schedule.AllDayEventsAlignment;
 				if(grayShading)
 				{
@@ -2666,14 +2666,14 @@ namespace Janus.Windows.Schedule
 		{
 			if(day != null)
 			{
-				AppointmentBox box = new AppointmentBox(app, rowHeight, (int)interval, false, ScheduleView.DayView, date, schedule);
-				box.Font = DayFont;
-				box.SetStartTime(new TimeSpan(0, firstSlot * slotMinutes, 0));
-				box.SetEndTime(new TimeSpan(0, (firstSlot + slotCount) * slotMinutes, 0));
+				AppointmentRenderer box = new AppointmentRenderer(app, rowHeight, (int)interval, false, ScheduleView.DayView, date, schedule);
+				box.TextFont = DayFont;
+				box.DayStart = new TimeSpan(0, firstSlot * slotMinutes, 0);
+				box.DayEnd = new TimeSpan(0, (firstSlot + slotCount) * slotMinutes, 0);
 				if(schedule.GroupsByOwner())
-					box.SetOwner(day.GetOwner());
+					box.Owner = day.GetOwner();
 				else
-					box.SetOwner(null);
+					box.Owner = null;
 				displayedAppointments.Add(box);
 			}
 		}
@@ -2727,8 +2727,8 @@ namespace Janus.Windows.Schedule
 		{
 			if(displayedAppointments != null)
 			{
-				foreach(AppointmentBox box in displayedAppointments)
-					box.Release();
+				foreach(AppointmentRenderer box in displayedAppointments)
+					box.StopToolTip();
 				displayedAppointments.Clear();
 			}
 		}
@@ -2759,7 +2759,7 @@ namespace Janus.Windows.Schedule
 			return bounds;
 		}
 
-		private bool ShouldDrawTimeHint(AppointmentBox box)
+		private bool ShouldDrawTimeHint(AppointmentRenderer box)
 		{
 			if(schedule.ShowTimeHintOnAppointments == TimeHintOnAppointments.Never)
 				return false;
@@ -2767,14 +2767,14 @@ namespace Janus.Windows.Schedule
 				return true;
 			// In automatic mode the hint is shown when the box is cut at either end, meaning the
 			// start is shifted or the end goes past EndTime.
-			if(box.GetStartTime() != box.GetAppointment().StartTime.TimeOfDay)
+			if(box.DayStart != box.Appointment.StartTime.TimeOfDay)
 				return true;
-			if(box.GetEndTime() > EndTime)
+			if(box.DayEnd > EndTime)
 				return true;
 			return false;
 		}
 
-		private void DrawAppointmentBox(Graphics g, AppointmentBox box, Rectangle bounds, Rectangle clipBounds)
+		private void DrawAppointmentBox(Graphics g, AppointmentRenderer box, Rectangle bounds, Rectangle clipBounds)
 		{
 			Rectangle innerRect;
 			Region clipRegion = null;
@@ -2786,16 +2786,16 @@ namespace Janus.Windows.Schedule
 			ScheduleFormatStyle baseStyle = null;
 			ScheduleFormatStyle appStyle = null;
 			baseStyle = new ScheduleFormatStyle(schedule.AppointmentsFormatStyle);
-			appStyle = baseStyle.Intersect(box.GetAppointment().FormatStyle);
-			int imageIndex1 = box.GetAppointment().ImageIndex1;
-			int imageIndex2 = box.GetAppointment().ImageIndex2;
-			int imageIndex3 = box.GetAppointment().ImageIndex3;
-			int imageIndex4 = box.GetAppointment().ImageIndex4;
+			appStyle = baseStyle.Intersect(box.Appointment.FormatStyle);
+			int imageIndex1 = box.Appointment.ImageIndex1;
+			int imageIndex2 = box.Appointment.ImageIndex2;
+			int imageIndex3 = box.Appointment.ImageIndex3;
+			int imageIndex4 = box.Appointment.ImageIndex4;
 			Brush backBrush;
-			Color borderColor = box.GetAppointment().BorderColor;
+			Color borderColor = box.Appointment.BorderColor;
 			foreach(ScheduleFormatCondition condition in schedule.FormatConditions)
 			{
-				if(condition.Enabled && condition.Evaluate(box.GetAppointment()))
+				if(condition.Enabled && condition.Evaluate(box.Appointment))
 				{
 					appStyle = appStyle.Intersect(condition.FormatStyle);
 					if(condition.ImageIndex1 != -1)
@@ -2813,7 +2813,7 @@ namespace Janus.Windows.Schedule
 			box.DrawBorder(g, box.Bounds, borderColor, grayShading, GetAppointmentOutlinePen());
 			if(grayShading)
 			{
-				backBrush = box.GetBackBrush(appStyle, innerRect);
+				backBrush = box.GetBackgroundBrush(appStyle, innerRect);
 				if(backBrush != null)
 					g.FillRectangle(backBrush, innerRect);
 			}
@@ -2823,10 +2823,10 @@ namespace Janus.Windows.Schedule
 			clipBounds.Intersect(innerRect);
 			clipRegion = new Region(clipBounds);
 			g.Clip = clipRegion;
-			if(box.HasImages(imageIndex1, imageIndex2, imageIndex3, imageIndex4))
+			if(box.HasIcons(imageIndex1, imageIndex2, imageIndex3, imageIndex4))
 			{
-				box.DrawImages(g, innerRect.Width, innerRect.Left, innerRect.Top, innerRect.Height, box.GetAppointment(), imageIndex1, imageIndex2, imageIndex3, imageIndex4, false);
-				appointmentTextLeft = box.ImagesRight;
+				box.DrawIcons(g, innerRect.Width, innerRect.Left, innerRect.Top, innerRect.Height, box.Appointment, imageIndex1, imageIndex2, imageIndex3, imageIndex4, false);
+				appointmentTextLeft = box.textLeft;
 			}
 			else
 				appointmentTextLeft = innerRect.Left;
@@ -2839,15 +2839,15 @@ namespace Janus.Windows.Schedule
 				hiddenHeight = timeNavigatorTop - innerRect.Top;
 				textRect.Y += hiddenHeight;
 				textRect.Height -= hiddenHeight;
-				box.SetStartTime(StartTime);
+				box.DayStart = StartTime;
 			}
 			string text = "";
-			if(box.GetAppointment().Prefix != "")
-				text = string.Concat(box.GetAppointment().Prefix, global::b.a("ᒉ"), box.GetAppointment().Text);
+			if(box.Appointment.Prefix != "")
+				text = string.Concat(box.Appointment.Prefix, global::b.a("ᒉ"), box.Appointment.Text);
 			else if(schedule.AppointmentsPrefix != "")
-				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.GetAppointment().Text);
+				text = string.Concat(schedule.AppointmentsPrefix, global::b.a("ᒉ"), box.Appointment.Text);
 			else
-				text = box.GetAppointment().Text;
+				text = box.Appointment.Text;
 			if(grayShading)
 				box.DrawText(g, text, textRect, this.ResolveHeaderFont(appStyle), box.GetForeBrush(appStyle), this.ShouldDrawTimeHint(box));
 			else
@@ -2874,7 +2874,7 @@ namespace Janus.Windows.Schedule
 			Rectangle boxRect;
 			if(schedule.View == ScheduleView.DayView || schedule.View == ScheduleView.WorkWeek)
 			{
-				foreach(AppointmentBox allDayBox in allDayAppointments)
+				foreach(AppointmentRenderer allDayBox in allDayAppointments)
 				{
 					boxRect = allDayBox.Bounds;
 					// In PagePerDay mode an all-day box is cut to the column width less 10, so it
@@ -2889,7 +2889,7 @@ namespace Janus.Windows.Schedule
 				clipRect.Height = bottomY - clipRect.Y;
 				Region clipRegion = new Region(clipRect);
 				g.Clip = clipRegion;
-				foreach(AppointmentBox timedBox in displayedAppointments)
+				foreach(AppointmentRenderer timedBox in displayedAppointments)
 				{
 					this.DrawAppointmentBox(g, timedBox, timedBox.Bounds, clipRect);
 				}
@@ -2900,7 +2900,7 @@ namespace Janus.Windows.Schedule
 			else
 			{
 				DayColumn day;
-				foreach(AppointmentBox box in displayedAppointments)
+				foreach(AppointmentRenderer box in displayedAppointments)
 				{
 					boxRect = box.Bounds;
 					day = dayColumns[box.DayIndex];
@@ -2934,19 +2934,19 @@ namespace Janus.Windows.Schedule
 		private bool PrepareAllDayAppointments(Graphics g, DayColumn day)
 		{
 			allDayCount = 0;
-			AppointmentBox oldBox;
+			AppointmentRenderer oldBox;
 			if(allDayAppointments != null && allDayAppointments.Count > 0)
 			{
 				while(allDayAppointments.Count > 0)
 				{
-					oldBox = (AppointmentBox)allDayAppointments[0];
+					oldBox = (AppointmentRenderer)allDayAppointments[0];
 					allDayAppointments.Remove(oldBox);
-					oldBox.Release();
+					oldBox.StopToolTip();
 				}
 			}
 			allDayAppointments = new ArrayList();
 
-			AppointmentBox box;
+			AppointmentRenderer box;
 			foreach(ScheduleAppointment app in schedule.VisibleAppointments)
 			{
 				if(app.Duration.TotalHours >= 24)
@@ -2977,21 +2977,21 @@ namespace Janus.Windows.Schedule
 		/// bounds until layout sets them. Each new box is added to allDayAppointments, so callers
 		/// must not add it again.
 		/// </summary>
-		internal AppointmentBox CreateAllDayBox(ScheduleAppointment forApp)
+		internal AppointmentRenderer CreateAllDayBox(ScheduleAppointment forApp)
 		{
-			AppointmentBox box = null;
-			box = new AppointmentBox(forApp, this.rowHeight, (int)interval, true, ScheduleView.MonthView,
+			AppointmentRenderer box = null;
+			box = new AppointmentRenderer(forApp, this.rowHeight, (int)interval, true, ScheduleView.MonthView,
 				forApp.StartTime, schedule);
-			box.Font = this.DayFont;
+			box.TextFont = this.DayFont;
 
 			if(forApp.Selected == true)
-				box.SetState(AppointmentState.Focus);
+				box.State = AppointmentState.Focus;
 			else
-				box.SetState(AppointmentState.Normal);
+				box.State = AppointmentState.Normal;
 			box.IsContinued = false;
 			box.Bounds = Rectangle.Empty;
-			box.IsMultiDay = true;
-			box.ShowTimeAsClocks = true;
+			box.AllDay = true;
+			box.ShowClock = true;
 
 			allDayAppointments.Add(box);
 			return box;
@@ -3001,10 +3001,10 @@ namespace Janus.Windows.Schedule
 		{
 			int maxHeight = this.printBounds.Top + this.rowHeight + 5;
 			ArrayList ar = schedule.DisplayedAppointments;
-			foreach(AppointmentBox box in ar)
+			foreach(AppointmentRenderer box in ar)
 			{
-				if(box.GetAppointment().GetDisplayBounds().Bottom > maxHeight)
-					maxHeight = box.GetAppointment().GetDisplayBounds().Bottom;
+				if(box.Appointment.GetDisplayBounds().Bottom > maxHeight)
+					maxHeight = box.Appointment.GetDisplayBounds().Bottom;
 			}
 			return maxHeight;
 		}
