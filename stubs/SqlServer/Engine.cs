@@ -627,7 +627,7 @@ namespace SqlServerStub
                         bool exists = ProcText(s.Name) != null;
                         if (exists && !s.Flag) throw new SqlError(2714, "There is already an object named '" + s.Name + "' in the database.");
                         if (!exists && s.Flag) throw new SqlError(208, "Invalid object name '" + s.Name + "'.");
-                        new Parser(s.Text, this).ProcHeader();
+                        var check = new Parser(s.Text, this); check.ProcHeader(); check.ParseBatch().ToList(); // syntax is checked when it is made, as SQL Server does
                         NonQuery("INSERT OR REPLACE INTO __procs (name, text) VALUES ($n, $t)", new Dictionary<string, object> { { "$n", s.Name }, { "$t", s.Text } });
                     }
                     return;
