@@ -15,6 +15,7 @@ namespace Janus.Windows.Schedule
 		private bool hasMoreAppointments;
 		private int displayDepth;
 		private ArrayList owners = new ArrayList();
+		private DayHeaderCollection rows = new DayHeaderCollection();
 
 		internal DateTime Date { get { return this.solteza_Date; } }
 		internal DateTime GetDate() { return this.solteza_Date; }
@@ -53,6 +54,9 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>The time rows of the column.</summary>
 		internal JNSAK Appointment { get { return this.solteza_item; } }
+
+		/// <summary>The hour cells of the column.</summary>
+		internal DayHeaderCollection GetRows() { return this.rows; }
 
 		internal int GetPage() { return this.page; }
 		internal void SetPage(int page) { this.page = page; }
