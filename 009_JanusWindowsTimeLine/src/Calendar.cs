@@ -848,7 +848,7 @@ namespace Janus.Windows.TimeLine
 					scrollBarStyle, 
 					clientRectangle, 
 					ActualBorderStyle );
-				scrollBarStyle.m();
+				scrollBarStyle.ResetState2();
 				scrollBarStyle = null;
 			
 			}
@@ -1123,7 +1123,7 @@ namespace Janus.Windows.TimeLine
 
 				if (scrollBarStyle != null)
 				{
-					scrollBarStyle.m();
+					scrollBarStyle.ResetState2();
 				}
 
 				daysBackStyle.ResetCache();
@@ -1636,8 +1636,8 @@ namespace Janus.Windows.TimeLine
 			{
 				backColor = style.BackColorGradient;
 			}
-			scrollButtons.a(g, rect, deflate, false, this.headerAppearance, backColor, style.GetBackColorBrush(rect));
-			scrollButtons.m();
+			scrollButtons.DrawButton(g, rect, deflate, false, this.headerAppearance, backColor, style.GetBackColorBrush(rect));
+			scrollButtons.ResetState2();
 			scrollButtons = null;
 		}
 

@@ -415,7 +415,7 @@ namespace Janus.Windows.TimeLine
 
 			System.Drawing.Pen penShadow = null;
 			if( borderStyle == BorderStyle.Flat )
-				return DrawRectangleBorder( MyGraph, MyStyle.GetFlatBorderPen(), Rect );
+				return DrawRectangleBorder( MyGraph, MyStyle.FlatBorderColorPen, Rect );
 
 
 			// Top and left edges are drawn first with one pen, then bottom and right with the
@@ -424,13 +424,13 @@ namespace Janus.Windows.TimeLine
 			{
 				case BorderStyle.Raised:
 				case BorderStyle.RaisedLight3D:
-					penShadow = MyStyle.GetHighlightPen();
+					penShadow = MyStyle.ControlLightLightPen;
 					break;
 				case BorderStyle.SunkenLight3D:
-					penShadow = MyStyle.GetShadowPen();
+					penShadow = MyStyle.ControlDarkPen;
 					break;
 				case BorderStyle.Sunken:
-					penShadow = MyStyle.GetDarkShadowPen();
+					penShadow = MyStyle.ControlDarkDarkPen;
 					break;
 			}
 
@@ -441,16 +441,16 @@ namespace Janus.Windows.TimeLine
 			switch( borderStyle )
 			{
 				case BorderStyle.Raised:
-					penShadow = MyStyle.GetDarkShadowPen();
+					penShadow = MyStyle.ControlDarkDarkPen;
 					break;
 				case BorderStyle.RaisedLight3D:
-					penShadow = MyStyle.GetShadowPen();
+					penShadow = MyStyle.ControlDarkPen;
 					break;
 				case BorderStyle.SunkenLight3D:
-					penShadow = MyStyle.GetHighlightPen();
+					penShadow = MyStyle.ControlLightLightPen;
 					break;
 				case BorderStyle.Sunken:
-					penShadow = MyStyle.GetHighlightPen();
+					penShadow = MyStyle.ControlLightLightPen;
 					break;
 			}
 
@@ -462,18 +462,18 @@ namespace Janus.Windows.TimeLine
 				Rect.Inflate( -1, -1 );
 
 				if( borderStyle == BorderStyle.Raised )
-					penShadow = MyStyle.GetLightPen();
+					penShadow = MyStyle.ControlLightPen;
 				else
-					penShadow = MyStyle.GetShadowPen();
+					penShadow = MyStyle.ControlDarkPen;
 
 				MyGraph.DrawLine( penShadow, Rect.Left, Rect.Bottom - 1, Rect.Left, Rect.Top );
 				MyGraph.DrawLine( penShadow, Rect.Left, Rect.Top, Rect.Right - 1, Rect.Top );
 
 
 				if( borderStyle == BorderStyle.Raised )
-					penShadow = MyStyle.GetShadowPen();
+					penShadow = MyStyle.ControlDarkPen;
 				else
-					penShadow = MyStyle.GetLightPen();
+					penShadow = MyStyle.ControlLightPen;
 
 
 				MyGraph.DrawLine( penShadow, Rect.Left, Rect.Bottom - 1, Rect.Right - 1, Rect.Bottom - 1 );

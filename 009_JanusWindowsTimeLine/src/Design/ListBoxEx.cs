@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine.Design
             // shrunk by 2 pixels on every side and 6 more in width, so text does not overlap the
             // arrow.
             Rectangle rect = new Rectangle(rectScrollArrow.Right - 10, rectScrollArrow.Top, 10, rectScrollArrow.Height);
-            _scrollbarStyle.DrawScrollBarArrow(e.Graphics, rect, 1, _vertPressed, _vertEnabled, base.Enabled);
+            _scrollbarStyle.DrawScrollButton(e.Graphics, rect, 1, _vertPressed, _vertEnabled, base.Enabled);
             rectScrollArrow.Inflate(-2, -2);
             rectScrollArrow.Width -= 6;
 

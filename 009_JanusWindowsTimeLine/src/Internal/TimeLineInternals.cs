@@ -193,7 +193,7 @@ namespace Janus.Windows.TimeLine
 
 		public void Draw(Graphics g, ScrollBarStyle sbStyle, bool isRtl)
 		{
-			sbStyle.DeflateRectangleForScrollBar(g, bounds, this.mouseOver, this.mousePressed);
+			sbStyle.DrawButton(g, bounds, this.mouseOver, this.mousePressed);
 			// Direction 0 draws only the background, used for label buttons.
 			if (arrowDirection != 0)            
 			{
@@ -209,7 +209,7 @@ namespace Janus.Windows.TimeLine
 
 		public void DrawLabel(Graphics g, string text, System.Drawing.Font font, ScrollBarStyle sbStyle, bool isRtl)
 		{
-			Rectangle bkgBounds = sbStyle.DeflateRectangleForScrollBar(g, bounds, this.mouseOver, this.mousePressed);
+			Rectangle bkgBounds = sbStyle.DrawButton(g, bounds, this.mouseOver, this.mousePressed);
 			StringFormat formatStyle=new StringFormat();
 
 			formatStyle.Alignment = StringAlignment.Center;
@@ -219,7 +219,7 @@ namespace Janus.Windows.TimeLine
 			if(isRtl)
 				formatStyle.FormatFlags |= StringFormatFlags.DirectionRightToLeft;
 
-			g.DrawString(text, font, sbStyle.GetLabelForeBrush(), bkgBounds, formatStyle);
+			g.DrawString(text, font, sbStyle.ControlTextBrush, bkgBounds, formatStyle);
 		}
 
 		public bool Contains(int x, int y) 
