@@ -2392,7 +2392,7 @@ namespace Janus.Windows.Schedule
 				return;
 			}
             
-            ArrayList arrApps = this.schedule.Appointments.GetAppointmentsByDatesInterval(this.dateRange);
+            ArrayList arrApps = this.schedule.Appointments.GetAppointmentsByDate(this.dateRange);
 
 			// dtCurrent carries over between appointments. An appointment ending on or before the
 			// day reached so far is skipped, and the walk starts again from the appointment's

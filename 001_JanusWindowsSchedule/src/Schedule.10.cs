@@ -29,8 +29,8 @@ namespace Janus.Windows.Schedule
 			this.recurrenceAppointments.Clear();
 
 			// Clean member collection.
-			allAppointments.a();
-			this.appointments.a();
+			allAppointments.DetachAll();
+			this.appointments.DetachAll();
 			this.currentAppointment = null;
 			this.selectedAppointments.a();
 			this.agp = null;
@@ -198,7 +198,7 @@ namespace Janus.Windows.Schedule
 							}
 						}
 						
-						this.allAppointments.d(appointment);
+						this.allAppointments.AddInternal(appointment);
 
 						// The row index is kept in f for this exception before it waits for the
 						// second pass.
@@ -274,7 +274,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void ResolveResolution()
 		{
-			this.appointments.a();
+			this.appointments.DetachAll();
 			
 			foreach (ScheduleAppointment app in this.allAppointments)
 			{
@@ -289,14 +289,14 @@ namespace Janus.Windows.Schedule
 					{
 						if (this.FilterConditionApplied.a(app))
 						{
-							this.appointments.d(app);
+							this.appointments.AddInternal(app);
 							app.schedule = null;
 						}
 					}
 					else
 					{
 						// Missing condition - so simple add
-						this.appointments.d(app);
+						this.appointments.AddInternal(app);
 						app.schedule = null;
 					}
 				}

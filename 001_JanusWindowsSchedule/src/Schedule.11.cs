@@ -1379,21 +1379,21 @@ namespace Janus.Windows.Schedule
 						{
 							if (app.Schedule == null)
 							{
-								app.ScheduleRoot = this;
+								app.schedule = this;
 							}
 							// Appointments failing the filter pass through ApplyFilter with the
 							// filtering flag set and keep ScheduleRoot. Matching ones have
 							// ScheduleRoot cleared.
 							if (!this.FilterConditionApplied.IsMatching(app))
 							{
-								app.IsUserModifiyingForFiltering = true;
-								this.Appointments.ApplyFilter(app);
-								app.ScheduleRoot = this;
-								app.IsUserModifiyingForFiltering = false;
+								app.removingByFilter = true;
+								this.Appointments.Detach(app);
+								app.schedule = this;
+								app.removingByFilter = false;
 							}
 							else
 							{
-								app.ScheduleRoot = null;
+								app.schedule = null;
 							}
 						}
 					}
@@ -1417,7 +1417,7 @@ namespace Janus.Windows.Schedule
 							}
 							this.IgnoreCollectionChange = true;
 							app.IsBeingDeletedFromRecurrencePattern = false;
-							app.ScheduleRoot = null;
+							app.schedule = null;
 							app.ScheduleAppointmentRoot = null;
 						}
 					

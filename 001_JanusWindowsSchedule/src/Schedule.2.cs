@@ -734,7 +734,7 @@ namespace Janus.Windows.Schedule
 						// Appointments are re-sorted for the target layout before the selected
 						// range is taken from abu.
 						ScheduleAppointmentDateComparer ds = new ScheduleAppointmentDateComparer();
-						appointments.InternalArrayList.Sort(ds);
+						appointments.items.Sort(ds);
 						dt = selectionRange.Start;
 						DateTime startdate = dt.Date;
 
@@ -776,7 +776,7 @@ namespace Janus.Windows.Schedule
 							this.currentDate = this.maxDate.Date;
 
 						ScheduleAppointmentTimeComparer ds2 = new ScheduleAppointmentTimeComparer();
-						appointments.InternalArrayList.Sort(ds2);
+						appointments.items.Sort(ds2);
 
 						dt = selectionRange.Start;
 						DateTime dt2 = dt.Date;

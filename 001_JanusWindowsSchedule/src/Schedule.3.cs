@@ -48,9 +48,9 @@ namespace Janus.Windows.Schedule
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
            	// passes afi.
            	if(!IsResourceAware && CurrentOwner != null)
-           		allDayAppointments = appointments.Find(range, false, afi);
+           		allDayAppointments = appointments.GetAppointments(range, false, afi);
            	else
-           		allDayAppointments = appointments.Find(range, false);
+           		allDayAppointments = appointments.GetAppointments(range, false);
            }
            else
            {
@@ -602,7 +602,7 @@ namespace Janus.Windows.Schedule
         public ScheduleAppointment[] GetAppointmentsFromDate(DateTime date)
         {
             // An empty result gives a zero-length array.
-            ArrayList el = appointments.Find(date);
+            ArrayList el = appointments.GetAppointmentsAt(date);
             ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
             
             int i = 0;
@@ -616,7 +616,7 @@ namespace Janus.Windows.Schedule
                 
         public ScheduleAppointment[] GetAppointmentsFromRange(DateRange range)
         {
-            ArrayList el = appointments.Find(range);
+            ArrayList el = appointments.GetAppointments(range);
             ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
             int i = 0;
             foreach (ScheduleAppointment app in el)
@@ -633,7 +633,7 @@ namespace Janus.Windows.Schedule
         	// Otherwise it is ignored and all appointments in the range are returned.
         	if(IsResourceAware)
 	        {
-	            ArrayList el = appointments.Find(range, owner.Value);                       
+	            ArrayList el = appointments.GetAppointments(range, owner.Value);                       
 	            ScheduleAppointment[] Array = new ScheduleAppointment[el.Count];
 	            int i = 0;
 	            foreach (ScheduleAppointment app in el)

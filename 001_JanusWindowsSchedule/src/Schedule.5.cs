@@ -685,7 +685,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						ArrayList arrayList = (ag() ? appointments.a(currentAppointment, appointment, CurrentOwner.Value) : appointments.a(currentAppointment, appointment));
+						ArrayList arrayList = (ag() ? appointments.GetAppointmentsBetween(currentAppointment, appointment, CurrentOwner.Value) : appointments.GetAppointmentsBetween(currentAppointment, appointment));
 						// abt is kept across aez.a() so that the Shift anchor survives the
 						// clearing of the selection.
 						ScheduleAppointment scheduleAppointment = currentAppointment;

@@ -1259,7 +1259,7 @@ namespace Janus.Windows.Schedule
                             // If AddNew fails, the appointment is removed from both collections
                             // before the exception is rethrown, so it does not stay on screen
                             // without a row.
-                            this.appointments.RemoveInternal(appointment);
+                            this.appointments.Detach(appointment);
                             this.dataAppointments.RemoveInternal(appointment);
                             throw ex;
                         }
@@ -1379,7 +1379,7 @@ namespace Janus.Windows.Schedule
                     }
                     if (!this.FilterConditionApplied.Matches(appointment) && this.appointments.Contains(appointment)) {
                         appointment.removingByFilter = true;
-                        this.appointments.RemoveInternal(appointment);
+                        this.appointments.Detach(appointment);
                         appointment.schedule = this;
                         appointment.removingByFilter = false;
                     }
@@ -1424,7 +1424,7 @@ namespace Janus.Windows.Schedule
                     }
                     if (!this.FilterConditionApplied.Matches(appointment) && this.appointments.Contains(appointment)) {
                         appointment.removingByFilter = true;
-                        this.appointments.RemoveInternal(appointment);
+                        this.appointments.Detach(appointment);
                         appointment.schedule = this;
                         appointment.removingByFilter = false;
                     }

@@ -102,7 +102,7 @@ namespace Janus.Windows.Schedule
                                 // ajs is raised only while zb.a runs, and ajb is assigned again
                                 // afterwards.
                                 appointment.removingByFilter = true;
-                                appointments.a(appointment);
+                                appointments.Detach(appointment);
 
                                 appointment.schedule = this;
                                 appointment.removingByFilter = false;
@@ -112,7 +112,7 @@ namespace Janus.Windows.Schedule
                         {
                             if (!appointments.Contains(appointment))
                             {
-                                appointments.d(appointment);
+                                appointments.AddInternal(appointment);
                                 appointment.schedule = null;
                             }
                         }
@@ -260,7 +260,7 @@ namespace Janus.Windows.Schedule
                         if (appointments.Contains(updateAppointment))
                         {
                             updateAppointment.removingByFilter = true;
-                            appointments.a(updateAppointment);
+                            appointments.Detach(updateAppointment);
 
                             updateAppointment.schedule = this;
                             updateAppointment.removingByFilter = false;
@@ -270,7 +270,7 @@ namespace Janus.Windows.Schedule
                     {
                         if (!appointments.Contains(updateAppointment))
                         {
-                            appointments.d(updateAppointment);
+                            appointments.AddInternal(updateAppointment);
                             updateAppointment.schedule = null;
                         }
                     }
@@ -296,8 +296,8 @@ namespace Janus.Windows.Schedule
                 appointmentsLayoutDirty = true;
 
                 // The appointment is removed from both zb and zc.
-                appointments.a(deleteAppointment);
-                allAppointments.a(deleteAppointment);
+                appointments.Detach(deleteAppointment);
+                allAppointments.Detach(deleteAppointment);
                 afw = true;
 
                 Invalidate();
@@ -347,8 +347,8 @@ namespace Janus.Windows.Schedule
                     // from acy. A reset of the same list arrives through _ListChanged as Reset.
                     if (ListManager.List != acy)
                     {
-                        appointments.a();
-                        allAppointments.a();
+                        appointments.DetachAll();
+                        allAppointments.DetachAll();
                         dataBinding = true;
                         X();
                         dataBinding = false;
@@ -358,8 +358,8 @@ namespace Janus.Windows.Schedule
                 else
                 {
                     // Clear both collections
-                    appointments.a();
-                    allAppointments.a();
+                    appointments.DetachAll();
+                    allAppointments.DetachAll();
 
                     // aat is raised only for the duration of X().
                     dataBinding = true;
@@ -414,7 +414,7 @@ namespace Janus.Windows.Schedule
                     if (ev.OldIndex < 0)
                         goto case ListChangedType.ItemAdded;
 
-                    allAppointments.a(ev.OldIndex, ev.NewIndex);
+                    allAppointments.Move(ev.OldIndex, ev.NewIndex);
                     break;
 
                 // Resets all

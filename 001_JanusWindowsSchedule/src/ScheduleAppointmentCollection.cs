@@ -6,7 +6,9 @@ namespace Janus.Windows.Schedule
 	
 	public class ScheduleAppointmentCollection : IList, Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport
 	{
-		private ArrayList items;
+		internal ArrayList items;
+		// Set while Clear takes the appointments out, so an appointment does not remove itself again.
+		internal bool isClearing;
 		internal ArrayList sortedItems;
 		private JNSR sortComparer;
 		private TimeSpan defaultDuration;
@@ -879,11 +881,13 @@ namespace Janus.Windows.Schedule
 		{
 			// As in DetachAll, i never moves from 0. The loop ends only when each Remove call
 			// really takes the first entry out of items.
+			this.isClearing = true;
 			for (int i = 0; i < items.Count; i--, i++)
 			{
 				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
 				this.Remove(scheduleappointment);
 			}
+			this.isClearing = false;
 			sortedItems.Clear();
 			this.InvalidateSchedule();
 			this.NotifyEdit((ScheduleAppointment)null, EditType.Clear);
