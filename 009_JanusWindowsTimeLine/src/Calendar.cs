@@ -706,7 +706,7 @@ namespace Janus.Windows.TimeLine
 						{
 							this.helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);	
 							monthDropDown.ts = this.helper.l;		
-							this.helper.apt();	
+							this.helper.ReleaseResources();	
 							this.helper = null;		
 						}
 						else
@@ -835,7 +835,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					clientRectangle = Utilities.DrawRectangleBorder(g, helper.a(), clientRectangle );
+					clientRectangle = Utilities.DrawRectangleBorder(g, helper.HeaderBorderPen, clientRectangle );
 					Utilities.DrawRectangleBorder(g, SystemPens.ControlLightLight, clientRectangle );
 				}
 			}
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.helper != null)
 			{
-				helper.apt();
+				helper.ReleaseResources();
 				helper = null;
 			}
 
@@ -1487,7 +1487,7 @@ namespace Janus.Windows.TimeLine
 					if (bitmap != null)
 					{
 						bitmap.MakeTransparent(Color.Magenta);
-						helper.a(g, bitmap, rect, foreColor, i, this.borderSize.Width / 2);
+						helper.DrawIconImage(g, bitmap, rect, foreColor, i, this.borderSize.Width / 2);
 					}
 				}
 				else
@@ -1496,7 +1496,7 @@ namespace Janus.Windows.TimeLine
 					if (bitmap2 != null)
 					{
 						bitmap2.MakeTransparent(Color.Magenta);
-						helper.a(g, bitmap2, rect, foreColor, i, this.borderSize.Width / 2);
+						helper.DrawIconImage(g, bitmap2, rect, foreColor, i, this.borderSize.Width / 2);
 					}
 				}
 			}

@@ -69,7 +69,7 @@ namespace Janus.Windows.TimeLine
 			Pen pen = null;
 			if (isGroupSelected)
 			{
-				pen = this.dragHelper.a(visualStyle);
+				pen = this.dragHelper.GetTabColorPen(visualStyle);
 			}
 			else if (!formatStyle2.BackColorGradient.IsEmpty)
 			{
@@ -109,7 +109,7 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle rectangle6 = rectangle4;
 					rectangle6.Width = rectangle.Width;
-					graphics.FillRectangle(this.dragHelper.a(rectangle6, visualStyle), rectangle4);
+					graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rectangle6, visualStyle), rectangle4);
 				}
 				// Separators go between ancestor indent columns only: none at the left edge (i =
 				// 0), and the row's own left border is drawn at 133.
@@ -121,7 +121,7 @@ namespace Janus.Windows.TimeLine
 			}
 			if (isGroupSelected && !jnsq.a())
 			{
-				graphics.FillRectangle(this.dragHelper.a(rect2, visualStyle), rect2);
+				graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rect2, visualStyle), rect2);
 			}
 			else
 			{
@@ -783,7 +783,7 @@ namespace Janus.Windows.TimeLine
 			if (flag)
 			{
 				VisualStyle style = this.a(area);
-				pen = this.dragHelper.a(style);
+				pen = this.dragHelper.GetTabColorPen(style);
 			}
 			else
 			{
@@ -1031,7 +1031,7 @@ namespace Janus.Windows.TimeLine
 			VisualStyle style = this.a(ThemedArea.LowerTierScale);
 			if (drawNewTimes)
 			{
-				pen = this.dragHelper.a(style);
+				pen = this.dragHelper.GetTabColorPen(style);
 			}
 			else
 			{

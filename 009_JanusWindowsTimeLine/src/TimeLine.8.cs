@@ -1290,7 +1290,7 @@ namespace Janus.Windows.TimeLine
 					}
 					this.dragHelper = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 				}
-				return this.dragHelper.a(this.a(ThemedArea.Border));
+				return this.dragHelper.GetTabColorPen(this.a(ThemedArea.Border));
 			}
 			else
 			{
@@ -1466,7 +1466,7 @@ namespace Janus.Windows.TimeLine
 			// them again.
 			if (this.dragHelper != null)
 			{
-				this.dragHelper.apt();
+				this.dragHelper.ReleaseResources();
 				this.dragHelper = null;
 			}
 

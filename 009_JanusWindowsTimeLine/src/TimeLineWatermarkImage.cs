@@ -426,7 +426,7 @@ namespace Janus.Windows.TimeLine
 				{
 					HeaderPainter uiHelpers = new HeaderPainter(null, null, SystemColors.ControlText);
 					washColor = uiHelpers.kw;
-					uiHelpers.apt();
+					uiHelpers.ReleaseResources();
 					uiHelpers = null;
 				}
 				else
