@@ -20,72 +20,47 @@ namespace Janus.Windows.ButtonBar
 
 		private void LoadLayout(JanusLayoutReader reader)
 		{
-			// Most values below headerGroupVisible straight into backing fields without running property setters.
-			// The single ApplyChanges(true) at the end brings the display up to date. BackColor,
-			// VisualStyle, BackgroundImage, Font and ScrollLocation headerGroupVisible through their properties.
-			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBackColor",typeof(Color),SystemColors.Control);
+			// Every value is read under the key SerializeLayout writes it with, and a missing one
+			// takes the value SerializeLayout compares against. Most go straight into backing
+			// fields without running property setters; the single a(true) at the end brings the
+			// display up to date. BackColor, VisualStyle, BackgroundImage, Font and
+			// ScrollLocation go through their properties.
+			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"),typeof(Color),SystemColors.Control);
+			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"),typeof(Color),SystemColors.Window);
+			this.customDropLineColor = (Color)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓛᓘᓙᒵᓒᓗᓎᒬᓘᓕᓘᓛ"),typeof(Color),Color.Red);
+			this.flatBorderColor = (Color)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒯᓕᓊᓝᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"),typeof(Color),SystemColors.ControlDark);
 
-			this.groupBackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarGroupBackColor",typeof(Color),SystemColors.Window);
+			// The existing style objects are handed over instead of being replaced by assignment.
+			this.ResetAndDeserializeFormatStyle(reader,global::b.a("ᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"),this.GroupsFormatStyle);
+			this.ResetAndDeserializeFormatStyle(reader,global::b.a("ᒱᓘᓟᓎᓛᒲᓝᓎᓖᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"),this.HoverItemFormatStyle);
+			this.ResetAndDeserializeFormatStyle(reader,global::b.a("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"),this.ItemsFormatStyle);
+			this.ResetAndDeserializeFormatStyle(reader,global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓝᓎᓖᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"),this.SelectedItemFormatStyle);
+			this.ResetAndDeserializeFormatStyle(reader,global::b.a("ᒰᓛᓘᓞᓙᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"),this.GroupsBackgroundFormatStyle);
 
-			this.controlAreaBackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarControlAreaBackColor",typeof(Color),Color.Red);
+			this.largeImageSize = (Size)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒵᓊᓛᓐᓎᒲᓖᓊᓐᓎᒼᓒᓣᓎ"),typeof(Size),Size.Empty);
+			this.customSmallImageSize = (Size)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓖᓊᓕᓕᒲᓖᓊᓐᓎᒼᓒᓣᓎ"),typeof(Size),Size.Empty);
+			reader.DeserializeObject(global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎᒪᓛᓎᓊᓜ"), this.VisualStyleAreas);
+			this.VisualStyle = (VisualStyle)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎ"),typeof(VisualStyle),VisualStyle.Standard);
 
-			this.headerBackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarHeaderBackColor",typeof(Color),SystemColors.ControlDark);
-
-			// The existing style object is handed over instead of being replaced by assignment.
-			this.DeserializeProperty(reader,"GroupsFormatStyle",this.GroupsFormatStyle);
-
-
-			this.DeserializeProperty(reader,"HoverItemFormatStyle",this.HoverItemFormatStyle);
-
-	
-			this.DeserializeProperty(reader,"ItemsFormatStyle",this.ItemsFormatStyle);
-
-			this.imageSize = (Size)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarImageSize",typeof(Size),Size.Empty);
-
-
-			this.DeserializeProperty(reader,"SelectedItemFormatStyle",this.SelectedItemFormatStyle);
-		
-			this.DeserializeProperty(reader,"ButtonBarGroupBackgroundFormatStyle",this.groupsBackgroundFormatStyle);
-			
-			this.imageSizeItem = (Size)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarImageSizeItem",typeof(Size),Size.Empty);
-						
-			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas); 
-			this.VisualStyle = (VisualStyle)JanusLayoutReader.GetPropertyValue(reader,"VisualStyle",typeof(VisualStyle),VisualStyle.Standard);
-
-			this.groupHeaders = (bool)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarGroupHeaders",typeof(bool),true);
-
-			this.alphaBlend = (int)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarAlphaBlend",typeof(int),255);
-
-			this.alphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarAlphaMode",typeof(AlphaMode),AlphaMode.Opaque); 
-
-			this.blendMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBlendModeGroup",typeof(AlphaMode),AlphaMode.Empty); 
-
-			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBackgroundImage",typeof(Image),null);
-
-			this.imageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBackgroundImageDrawMode",typeof(ImageDrawMode),ImageDrawMode.Stretched);
-
-			this.borderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBorderStyle",typeof(BorderStyle),BorderStyle.Light3D);
-
-			this.onHoverRatio = (float)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOnHoverRatio",typeof(float),0f);
-
-			this.onHoverOpacity = (int)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOnHoverOpacity",typeof(int),-1);
-
-			this.onPressOpacity = (int)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOnPressOpacity",typeof(int),-1);
-
-			this.onHoverOpacityGroup = (int)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOnHoverOpacityGroup",typeof(int),-1);
-
-			this.dragMode = (DragMode)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarDragMode",typeof(DragMode),DragMode.Automatic);
-
-			this.dragStyle = (DragStyle)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarDragStyle",typeof(DragStyle),DragStyle.DropLine);
-
-			this.Font = (Font)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarFont",typeof(System.Drawing.Font),Control.DefaultFont);
-
-			this.blendModeGroup = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarBlendModeGroup",typeof(AlphaMode),AlphaMode.Empty);
-
-			this.groupAppearance = (GroupAppearance)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarGroupAppearance",typeof(GroupAppearance),GroupAppearance.Light3D);
+			this.allowDragGroups = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒪᓕᓕᓘᓠᒭᓛᓊᓐᒰᓛᓘᓞᓙᓜ"),typeof(bool),true);
+			this.alphaTransparency = (int)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒪᓕᓙᓑᓊ"),typeof(int),255);
+			this.alphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒪᓕᓙᓑᓊᒶᓘᓍᓎ"),typeof(AlphaMode),AlphaMode.Opaque);
+			this.backgroundAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"),typeof(AlphaMode),AlphaMode.Empty);
+			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎ"),typeof(Image),null);
+			this.imageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"),typeof(ImageDrawMode),ImageDrawMode.Stretched);
+			this.borderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓘᓛᓍᓎᓛᒼᓝᓢᓕᓎ"),typeof(BorderStyle),BorderStyle.None);
+			this.imageDepth = (float)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"),typeof(float),0f);
+			this.defaultGroupImageIndex = (int)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒰᓛᓘᓞᓙᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"),typeof(int),-1);
+			this.defaultItemLargeImageIndex = (int)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᒵᓊᓛᓐᓎᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"),typeof(int),-1);
+			this.defaultItemSmallImageIndex = (int)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᒼᓖᓊᓕᓕᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"),typeof(int),-1);
+			this.dragAppearance = (DragMode)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓛᓊᓐᒶᓘᓍᓎ"),typeof(DragMode),DragMode.Automatic);
+			this.dragStyle = (DragStyle)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒭᓛᓊᓐᒼᓝᓢᓕᓎ"),typeof(DragStyle),DragStyle.DropLine);
+			this.Font = (Font)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒯᓘᓗᓝ"),typeof(System.Drawing.Font),Control.DefaultFont);
+			this.fontAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒯᓘᓛᓎᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"),typeof(AlphaMode),AlphaMode.Empty);
+			this.groupAppearance = (GroupAppearance)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒰᓛᓘᓞᓙᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"),typeof(GroupAppearance),GroupAppearance.Flat);
 
 			// Deserialize Groups
-			PropertyValue groupsProperty = reader["ButtonBarGroups"];
+			PropertyValue groupsProperty = reader[global::b.a("ᒰᓛᓘᓞᓙᓜ")];
 			// The old collection is emptied before a new one replaces it. Code still holding the
 			// old collection sees it empty, not stale groups.
 			this.groups.Clear(); // Clear previous values.
@@ -95,22 +70,18 @@ namespace Janus.Windows.ButtonBar
 			if (groupsProperty != null)
 				groupsProperty.DeserializeObject(this.groups);
 
-			this.headerGroupVisible = (bool)JanusLayoutReader.GetPropertyValue(reader,"SelectIndexOnMouseMove",typeof(bool),true);
-
-			this.itemAppearance = (ItemAppearance)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarItemAppearance",typeof(ItemAppearance),ItemAppearance.PopUp);
-
-			this.keepSelection = (bool)JanusLayoutReader.GetPropertyValue(reader,"KeepSelection",typeof(bool),true); 
-
-			this.orientation = (ButtonBarOrientation)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOrientation",typeof(ButtonBarOrientation),ButtonBarOrientation.Vertical);
-			this.ownerDrawnArea = (OwnerDrawnArea)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarOwnerDrawnArea",typeof(OwnerDrawnArea),OwnerDrawnArea.None);
-			this.ScrollLocation = (ScrollLocation)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarScrollLocation",typeof(ScrollLocation),ScrollLocation.GroupsLevel);
-			this.selectionArea = (SelectionArea)JanusLayoutReader.GetPropertyValue(reader,"ButtonBarSelectionArea",typeof(SelectionArea),SelectionArea.FullItem);
-			this.selectIndexOnMouseMove = (bool)JanusLayoutReader.GetPropertyValue(reader,"showGroupContextMenu",typeof(bool),false);
-			this.showChevron = (bool)JanusLayoutReader.GetPropertyValue(reader,"chevronItemAppearance",typeof(bool),true);
-
-			this.themedArea = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader,"themedArea",typeof(ThemedArea),ThemedArea.All);
+			this.headerGroupVisible = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒱᓎᓊᓍᓎᓛᒰᓛᓘᓞᓙᒿᓒᓜᓒᓋᓕᓎ"),typeof(bool),true);
+			this.itemAppearance = (ItemAppearance)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒲᓝᓎᓖᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"),typeof(ItemAppearance),ItemAppearance.Flat);
+			this.keepSelection = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒴᓎᓎᓙᒼᓎᓕᓎᓌᓝᓒᓘᓗ"),typeof(bool),true);
+			this.orientation = (ButtonBarOrientation)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒸᓛᓒᓎᓗᓝᓊᓝᓒᓘᓗ"),typeof(ButtonBarOrientation),ButtonBarOrientation.Vertical);
+			this.ownerDrawnArea = (OwnerDrawnArea)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒸᓠᓗᓎᓛᒭᓛᓊᓠᓗᒪᓛᓎᓊ"),typeof(OwnerDrawnArea),OwnerDrawnArea.None);
+			this.ScrollLocation = (ScrollLocation)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓌᓛᓘᓕᓕᒵᓘᓌᓊᓝᓒᓘᓗ"),typeof(ScrollLocation),ScrollLocation.None);
+			this.selectionArea = (SelectionArea)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓎᓕᓎᓌᓝᓒᓘᓗᒪᓛᓎᓊ"),typeof(SelectionArea),SelectionArea.FullItem);
+			this.shadowOnHover = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓑᓊᓍᓘᓠᒸᓗᒱᓘᓟᓎᓛ"),typeof(bool),false);
+			this.showToolTips = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓑᓘᓠᒽᓘᓘᓕᒽᓒᓙᓜ"),typeof(bool),true);
+			this.themedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"),typeof(ThemedArea),ThemedArea.All);
 			// Runs once, after every field has been read.
-			this.ApplyChanges (true);
+			this.a(true);
 		}
 		#endregion
 		/// <summary>
@@ -149,7 +120,7 @@ namespace Janus.Windows.ButtonBar
 
 				// Deserialize layouts
 				this.layouts.Clear();
-				control = r["ButtonBarLayouts"];
+				control = r[global::b.a("ᒵᓊᓢᓘᓞᓝᓜ")];
 				if (control != null) control.DeserializeObject(this.layouts); 
 				ButtonBarLayout buttonBarLayout = this.layouts.GetCurrentLayout();
 				// OnLayoutLoad is called only in the branch where the stream names no current
@@ -181,17 +152,17 @@ namespace Janus.Windows.ButtonBar
 		private void InitializeCompontents()
 		{
 			// initialize images
-			this.imageList.Images.Clear();
+			this.internalImageList.Images.Clear();
 			Image imageNavyBlue = JNSN.getImageVS2003("NavyImage.bmp");
 			Image imageSilver = JNSN.getImageVS2003("SilverImage.bmp");
 			Image imageOlive = JNSN.getImageVS2003("OliveImage.bmp");
 			Image imageRoyal = JNSN.getImageVS2003("RoyalImage.bmp");
 			// Images that cannot be found are skipped, so the indexes of the following images in
-			// imageList move down.
-			if (imageNavyBlue != null) imageList.Images.Add(imageNavyBlue);
-			if (imageSilver != null) imageList.Images.Add(imageSilver);
-			if (imageOlive != null) imageList.Images.Add(imageOlive);
-			if (imageRoyal != null) imageList.Images.Add(imageRoyal);
+			// internalImageList move down.
+			if (imageNavyBlue != null) internalImageList.Images.Add(imageNavyBlue);
+			if (imageSilver != null) internalImageList.Images.Add(imageSilver);
+			if (imageOlive != null) internalImageList.Images.Add(imageOlive);
+			if (imageRoyal != null) internalImageList.Images.Add(imageRoyal);
 			
 			this.visualStyleAreas = new ButtonBarVisualStyleAreas(this);
 			this.groups = new ButtonBarGroupCollection(this);
@@ -202,11 +173,11 @@ namespace Janus.Windows.ButtonBar
 			// header color when they are constructed. These fields must therefore be set before
 			// that point.
 			this.InitializeDefaults();
-			this.ApplyChanges(true);
+			this.a(true);
 			this.previousSelItem = null;
 			this.previousSelRect = Rectangle.Empty;
-			this.primaryHelper = new JNSP(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.imageList);
-			this.secondaryHelper = new JNSP(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.imageList);
+			this.primaryHelper = new JNSP(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.internalImageList);
+			this.secondaryHelper = new JNSP(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.internalImageList);
 			// The header group's scroll button scrolls up, and the body group's scroll button
 			// scrolls down.
 			this.primaryHelper.ScrollClick+=new EventHandler(HeaderGroup_Click);
@@ -241,7 +212,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		protected override void Dispose( bool disposing )
 		{
-			// The components container owns timer and imageList, so disposing it disposes
+			// The components container owns timer and internalImageList, so disposing it disposes
 			// both.
 			if (disposing && components != null) {
 				components.Dispose();
@@ -257,15 +228,15 @@ namespace Janus.Windows.ButtonBar
 		{
 			this.components = new System.ComponentModel.Container();
 			this.timer = new System.Windows.Forms.Timer(this.components);
-			this.imageList = new System.Windows.Forms.ImageList(this.components);
+			this.internalImageList = new System.Windows.Forms.ImageList(this.components);
 			this.editTextBox = new System.Windows.Forms.TextBox();
 			this.timer.Tick += new System.EventHandler(this.ScrollTimer_Tick);
 			// 
-			// imageList
+			// internalImageList
 			// 
-			this.imageList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit;
-			this.imageList.ImageSize = new System.Drawing.Size(15, 15);
-			this.imageList.TransparentColor = System.Drawing.Color.Magenta;
+			this.internalImageList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit;
+			this.internalImageList.ImageSize = new System.Drawing.Size(15, 15);
+			this.internalImageList.TransparentColor = System.Drawing.Color.Magenta;
 			// 
 			// editTextBox
 			// 
@@ -303,14 +274,14 @@ namespace Janus.Windows.ButtonBar
 				if ((onH) &&(this.group.Enabled))
 				{
 					this.timer.Start();
-					this.selItem = null;
+					this.selectedItem = null;
 					this.SelectItem(null);
 					// The group is fully initialized only on the first open, with a non-empty
 					// group area and no scroll under way. In every other case it is just made the
 					// selected group.
 					if (!initCalled
-						&&this.groupRectangle.Height>0
-						&&this.groupRectangle.Width>0
+						&&this.clientArea.Height>0
+						&&this.clientArea.Width>0
 						&&this.onScroll == OnScroll.None)
 						this.InitializeGroup(this.group);
 					else
@@ -398,7 +369,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			// Runs for every style, after the style-specific settings.
 			this.GroupsBackgroundFormatStyle.AssignStyle(style);
-			this.ApplyChanges(false);
+			this.a(false);
 		}
 
 		/// <summary>
@@ -441,8 +412,8 @@ namespace Janus.Windows.ButtonBar
 		#region SetVisualStudioStyle
 
 		/// <summary>
-		/// The only style method that also calls ApplyChanges(true) itself, before the caller's
-		/// ApplyChanges(false).
+		/// The only style method that also calls a(true) itself, before the caller's
+		/// a(false).
 		/// </summary>
 		private void SetVisualStudioStyle()
 		{
@@ -454,7 +425,7 @@ namespace Janus.Windows.ButtonBar
 			this.selectionArea = SelectionArea.FullItem;
 			this.SelectedItemFormatStyle.AssignStyle(ButtonBarStyle.VisualStudio);
 			this.selectIndexOnMouseMove = false;
-			this.ApplyChanges(true);
+			this.a(true);
 		}
 		#endregion
 		#region SetOutlookExpressStyle
@@ -585,8 +556,8 @@ namespace Janus.Windows.ButtonBar
 		{
 			// Only the vertical position decides which kind of hit is tested. Above or below the
 			// group area a group is looked for, and inside it an item. A point exactly on
-			// groupRectangle.Bottom counts as inside.
-			if (point.Y < this.groupRectangle.Top || point.Y > this.groupRectangle.Bottom) 
+			// clientArea.Bottom counts as inside.
+			if (point.Y < this.clientArea.Top || point.Y > this.clientArea.Bottom) 
 			{
 				if (this.GroupFromPoint(point.X, point.Y) != null)
 					return Janus.Windows.ButtonBar.HitTest.ButtonBarGroup;
@@ -731,8 +702,8 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Scrolls the current group back by one step. Every item of the group is shifted, and the
-		/// first visible item (selItem) moves back to the item at selItem's index. Returns without
-		/// change when selItem is null or no item has that index.
+		/// first visible item (selectedItem) moves back to the item at selectedItem's index. Returns without
+		/// change when selectedItem is null or no item has that index.
 		/// </summary>
 		internal void UpScroll()
 		{
@@ -755,12 +726,12 @@ namespace Janus.Windows.ButtonBar
 
 			lastItem = this.GetLastItem(this.currentGroup);
 
-			if (this.selItem == null) 
+			if (this.selectedItem == null) 
 			{
 				return;
 			}
 
-			firstItem = this.GetItemByIndex(this.selItem.index);
+			firstItem = this.GetItemByIndex(this.selectedItem.index);
 			
 			if (firstItem == null) 
 			{
@@ -786,7 +757,7 @@ namespace Janus.Windows.ButtonBar
 						item.Left = item.Left + width;
 					}
 				}								
-				this.Invalidate(this.groupRectangle); 
+				this.Invalidate(this.clientArea); 
 				this.FreeBitmaps(); 
 
 				// The down button is shown once the last item reaches past the group area, since
@@ -799,14 +770,14 @@ namespace Janus.Windows.ButtonBar
 					if (!horizontal) 
 					{
 						rectangle = lastItem.Rectangle;
-						if (rectangle.Bottom > this.groupRectangle.Bottom && !this.secondaryHelper.ButtonVisible) 
+						if (rectangle.Bottom > this.clientArea.Bottom && !this.secondaryHelper.ButtonVisible) 
 						{
 							this.secondaryHelper.ButtonVisible=true;
 						}
 					} else 
 					{
 						rectangle = lastItem.Rectangle;
-						if (rectangle.Right > this.groupRectangle.Right && !this.secondaryHelper.ButtonVisible) 
+						if (rectangle.Right > this.clientArea.Right && !this.secondaryHelper.ButtonVisible) 
 						{
 							this.secondaryHelper.ButtonVisible=true;
 						}
@@ -871,17 +842,17 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 				}
-				this.Invalidate(this.groupRectangle); 
+				this.Invalidate(this.clientArea); 
 				if (!horizontal) 
 				{
 					rectangle = lastItem.TextBounds;
-					if (rectangle.Bottom > this.groupRectangle.Bottom && !this.secondaryHelper.ButtonVisible) 
+					if (rectangle.Bottom > this.clientArea.Bottom && !this.secondaryHelper.ButtonVisible) 
 						this.secondaryHelper.ButtonVisible=true;
 				} 
 				else 
 				{
 					rectangle = lastItem.TextBounds;
-					if (rectangle.Right > this.groupRectangle.Right && !this.secondaryHelper.ButtonVisible) 
+					if (rectangle.Right > this.clientArea.Right && !this.secondaryHelper.ButtonVisible) 
 						this.secondaryHelper.ButtonVisible=true;
 				}
 			}
@@ -889,14 +860,14 @@ namespace Janus.Windows.ButtonBar
 			// top-left corner, offset by one pixel. Otherwise it is the item found by index above.
 			if (!horizontal || this.currentGroup.View == ButtonBarView.LargeIcons) 
 			{
-				selItem = firstItem;
+				selectedItem = firstItem;
 			} 
 			else 
 			{
-				selItem = this.ItemFromPoint(this.groupRectangle.Left + 1, this.groupRectangle.Top + 1);
+				selectedItem = this.ItemFromPoint(this.clientArea.Left + 1, this.clientArea.Top + 1);
 			}
 			// At index 0 there is nothing left to scroll back to, so the up button is hidden.
-			if (this.selItem != null && this.selItem.Index == 0) 
+			if (this.selectedItem != null && this.selectedItem.Index == 0) 
 			{
 				this.primaryHelper.ButtonVisible = false;
 			}		

@@ -13,7 +13,7 @@ namespace Janus.Windows.ButtonBar
 	public partial class ButtonBar : Control, IJanusControl
 	{
 		/// <summary>
-		/// Shifts every item of activeGroup back by one step of hx's size, then moves hx forward and updates
+		/// Shifts every item of activeGroup back by one step of firstVisibleItem's size, then moves firstVisibleItem forward and updates
 		/// primaryHelper and secondaryHelper. Any exception is caught and dropped, so callers never see a failure here.
 		/// </summary>
 		internal void Updationgroups()
@@ -29,39 +29,39 @@ namespace Janus.Windows.ButtonBar
 				if (this.orientation == ButtonBarOrientation.Horizontal) hori = true;
 				iterItem = ByLastVisibleItem( this.activeGroup );
 				// Returns before any item moves. iterItem has been looked up but not used.
-				if( this.hx == null )
+				if( this.firstVisibleItem == null )
 				{
 					return;
 				}
-				pimItem = WhereFirstVisibleItem( this.hx.Index );
+				pimItem = WhereFirstVisibleItem( this.firstVisibleItem.Index );
 
 				if( this.activeGroup.View == ButtonBarView.SmallIcons )
 				{
 					foreach( ButtonBarItem item in this.activeGroup.Items )
 					{
 						if( !hori )
-							item.ClientArea_Y = item.ClientArea_Y - this.hx.ClientArea.Height;
+							item.ClientArea_Y = item.ClientArea_Y - this.firstVisibleItem.ClientArea.Height;
 						else
-							item.ClientArea_X = item.ClientArea_X - this.hx.ClientArea.Width;
+							item.ClientArea_X = item.ClientArea_X - this.firstVisibleItem.ClientArea.Width;
 					}
 
 					Invalidate( this.clientArea );
 					allGroups_CollectionChanged();
 					// pimItem was looked up before the shift. Horizontally the item is instead
 					// found one pixel inside the top-left corner of clientArea, after the shift.
-					if( this.hx.Index < iterItem.Index )
+					if( this.firstVisibleItem.Index < iterItem.Index )
 					{
 						if( !hori )
 						{
-							this.hx = pimItem;
+							this.firstVisibleItem = pimItem;
 						}
 						else
 						{
-							this.hx = ItemAtLocation( this.clientArea.Left + 1, this.clientArea.Top + 1 );
+							this.firstVisibleItem = ItemAtLocation( this.clientArea.Left + 1, this.clientArea.Top + 1 );
 						}
 					}
 
-					if( this.hx.Index > 0 )
+					if( this.firstVisibleItem.Index > 0 )
 					{
 						if( !this.primaryHelper.Enabled )
 						{
@@ -88,12 +88,12 @@ namespace Janus.Windows.ButtonBar
 					// Vertical step is ClientArea.Height + ButtonArea.Height + 10, e.g. 36 + 20 +
 					// 10 = 66. Horizontal step is ClientArea.Width + 25, the same gap
 					// ArrangeGroupHorizontal leaves between large icons.
-					itemHeight = this.hx.ClientArea.Height;
-					groupsHeight = this.hx.ButtonArea.Height;
+					itemHeight = this.firstVisibleItem.ClientArea.Height;
+					groupsHeight = this.firstVisibleItem.ButtonArea.Height;
 
 					groupsHeight = itemHeight + groupsHeight + 10;
 
-					itemHeight = this.hx.ClientArea.Width + 25;
+					itemHeight = this.firstVisibleItem.ClientArea.Width + 25;
 					fullItem = false;
 					// In full-item selection the client area already spans icon and caption, so
 					// one ClientArea is the whole step. Horizontal columns touch with no 25 px
@@ -101,7 +101,7 @@ namespace Janus.Windows.ButtonBar
 					if( this.SelectionArea == SelectionArea.FullItem )
 					{
 						fullItem = true;
-						groupsHeight = this.hx.ClientArea.Height;
+						groupsHeight = this.firstVisibleItem.ClientArea.Height;
 						itemHeight = itemHeight - 25;
 					}
 
@@ -139,12 +139,12 @@ namespace Janus.Windows.ButtonBar
 
 					if( pimItem != null )
 					{
-						if( this.hx.Index < pimItem.Index )
-							this.hx = pimItem;
+						if( this.firstVisibleItem.Index < pimItem.Index )
+							this.firstVisibleItem = pimItem;
 					}
-					if( this.hx != null )
+					if( this.firstVisibleItem != null )
 					{
-						if( this.hx.Index > 0 )
+						if( this.firstVisibleItem.Index > 0 )
 						{
 							if( !this.primaryHelper.Enabled )
 								this.primaryHelper.SetMode( true );
@@ -186,7 +186,7 @@ namespace Janus.Windows.ButtonBar
 				if( this.smallImageList != value )
 				{
 					this.smallImageList = value;
-					RefreshLayout( false );
+					a(false);
 				}
 			}
 		}
@@ -215,7 +215,7 @@ namespace Janus.Windows.ButtonBar
 					this.primaryHelper.SetMode( true );
 					this.primaryHelper.Bounds = Rectangle.Empty;
 					this.primaryHelper.ScrollLocation = value;
-					RefreshLayout( true );
+					a(true);
 				}
 			}
 		}
@@ -236,19 +236,19 @@ namespace Janus.Windows.ButtonBar
 				if( this.largeImageList != value )
 				{
 					this.largeImageList = value;
-					RefreshLayout( false );
+					a(false);
 				}
 			}
 		}
 
 		/// <summary>
-		/// Order of precedence: iq, the group's Icon, its Image, the small list's size, then 16x16.
+		/// Order of precedence: customSmallImageSize, the group's Icon, its Image, the small list's size, then 16x16.
 		/// Groups use small-icon sizes in every view. A value equal to Size.Empty counts as unset.
 		/// </summary>
 		private Size GetGroupImageSize( ButtonBarGroup group )
 		{
-			if( this.iq != Size.Empty )
-				return this.iq;
+			if( this.customSmallImageSize != Size.Empty )
+				return this.customSmallImageSize;
 			else if( group.Icon != null )
 				return group.Icon.Size;
 			else if( group.Image != null )
@@ -260,15 +260,15 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		/// <summary>
-		/// Large icons use ir, Icon, Image, largeImageList, then 32x32. Every other view uses the small-icon
+		/// Large icons use largeImageSize, Icon, Image, largeImageList, then 32x32. Every other view uses the small-icon
 		/// chain.
 		/// </summary>
 		private Size GetItemImageSize( ButtonBarItem item )
 		{
 			if( item.Group.View == ButtonBarView.LargeIcons )
 			{
-				if( this.ir != Size.Empty )
-					return this.ir;
+				if( this.largeImageSize != Size.Empty )
+					return this.largeImageSize;
 				else if( item.Icon != null )
 					return item.Icon.Size;
 				else if( item.Image != null )
@@ -280,8 +280,8 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				if( this.iq != Size.Empty )
-					return this.iq;
+				if( this.customSmallImageSize != Size.Empty )
+					return this.customSmallImageSize;
 				else if( item.Icon != null )
 					return item.Icon.Size;
 				else if( item.Image != null )
@@ -295,14 +295,14 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Height is the taller of font height (truncated) and icon height, plus 6. Example: 13 px
-		/// font and 16 px icon give 22. Focused groups add jv.
+		/// font and 16 px icon give 22. Focused groups add hoverGroupFormatStyle.
 		/// </summary>
 		private int MeasureGroupHeight( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle innerStyle )
 		{
 			int height;
 			ButtonBarFormatStyle f1 = innerStyle.GetStyle(group.FormatStyle);
 			if( ( group.itemState & ItemState.Focus ) != 0 )
-				f1 = f1.GetStyle(jv);
+				f1 = f1.GetStyle(hoverGroupFormatStyle);
 			Font ft1 = f1.GetFont(this.Font);
 			height = (int)ft1.GetHeight( g );
 			int size1 = GetGroupImageSize(group).Height;
@@ -329,7 +329,7 @@ namespace Janus.Windows.ButtonBar
 		private void ArrangeGroupHorizontal( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
 		{
 			ButtonBarFormatStyle f1, f2, f3 = null;
-			f1 = backStyle.GetStyle(js);
+			f1 = backStyle.GetStyle(itemsFormatStyle);
 			f2 = f1.GetStyle(group.ItemsFormatStyle);
 			StringFormat sf1 = new StringFormat();
 			sf1.Alignment = StringAlignment.Center;
@@ -337,17 +337,17 @@ namespace Janus.Windows.ButtonBar
 			int maxX, maxWidth, maxHeight;
 			int currY = this.clientArea.Top;
 			Font ft1 = null;
-			if( this.hx == null || !this.hx.Visible )
+			if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 			{
-				this.hx = ByFirstVisibleItem(this.activeGroup);
+				this.firstVisibleItem = ByFirstVisibleItem(this.activeGroup);
 				maxX = this.clientArea.Left;
 			}
 			else
 			{
-				maxX = this.hx.ClientArea.Left;
+				maxX = this.firstVisibleItem.ClientArea.Left;
 			}
 
-			if( this.hx == null )
+			if( this.firstVisibleItem == null )
 				return;
 
 			int size1, size2;
@@ -373,7 +373,7 @@ namespace Janus.Windows.ButtonBar
 				// 2 = 19.
 				currY = ( this.clientArea.Height - ( maxHeight + 3 + maxWidth * 2 ) ) / 2;
 				maxX = this.clientArea.Left + 12;
-				for( size1 = this.hx.Index; size1 < group.Items.Count; size1++ )
+				for( size1 = this.firstVisibleItem.Index; size1 < group.Items.Count; size1++ )
 				{
 					item = group.Items[size1];
 					if( item.Visible )
@@ -398,12 +398,12 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				// Items before hx headerGroupVisible leftward from hx's caption box. Their caption boxes are not
+				// Items before firstVisibleItem headerGroupVisible leftward from firstVisibleItem's caption box. Their caption boxes are not
 				// measured and run down to clientArea.Bottom.
-				if( this.hx.Index > 0 )
+				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxX = this.hx.ButtonArea.Left - 5;
-					for( maxWidth1 = this.hx.Index - 1; maxWidth1 >= 0; maxWidth1-- )
+					maxX = this.firstVisibleItem.ButtonArea.Left - 5;
+					for( maxWidth1 = this.firstVisibleItem.Index - 1; maxWidth1 >= 0; maxWidth1-- )
 					{
 						item = group.Items[maxWidth1];
 						if( item.Visible )
@@ -429,7 +429,7 @@ namespace Janus.Windows.ButtonBar
 				sf1.FormatFlags |= StringFormatFlags.NoWrap;
 				maxWidth1 = 0;
 				list1 = new ArrayList();
-				for( size3 = this.hx.Index; size3 < group.Items.Count; size3++ )
+				for( size3 = this.firstVisibleItem.Index; size3 < group.Items.Count; size3++ )
 				{
 					tempItem = group.Items[size3];
 					if( tempItem.Visible )
@@ -480,12 +480,12 @@ namespace Janus.Windows.ButtonBar
 
 				list1.Clear();
 
-				if( this.hx.Index > 0 )
+				if( this.firstVisibleItem.Index > 0 )
 				{
 					maxWidth1 = 0;
 					currY = this.clientArea.Bottom;
 					maxX = this.clientArea.Left;
-					for( currPos = this.hx.Index - 1; currPos >= 0; currPos-- )
+					for( currPos = this.firstVisibleItem.Index - 1; currPos >= 0; currPos-- )
 					{
 						item1 = group.Items[currPos];
 						if( item1.Visible )
@@ -514,7 +514,7 @@ namespace Janus.Windows.ButtonBar
                                 {
                                     iter.ButtonWidth = maxWidth1;
                                     // A closed column is moved left by its own width and up by its
-                                    // unused top space, so it starts at clientArea.Top. Columns before hx
+                                    // unused top space, so it starts at clientArea.Top. Columns before firstVisibleItem
                                     // therefore pile up leftward from clientArea.Left.
                                     iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
                                     iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(maxX1);
@@ -552,7 +552,7 @@ namespace Janus.Windows.ButtonBar
 
 		private void ArrangeGroupFullItemSelection( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
 		{
-			ButtonBarFormatStyle groupFormat = backStyle.GetStyle(js);
+			ButtonBarFormatStyle groupFormat = backStyle.GetStyle(itemsFormatStyle);
 			ButtonBarFormatStyle innerStyle = groupFormat.GetStyle(group.ItemsFormatStyle);
 			ButtonBarFormatStyle itemStyle;
 			int maxY = this.clientArea.Top;
@@ -561,9 +561,9 @@ namespace Janus.Windows.ButtonBar
 			Size size;
 			int maxX = this.clientArea.Left;
 
-			if( this.hx == null || !this.hx.Visible )
+			if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 			{
-				this.hx = ByFirstVisibleItem(this.activeGroup);
+				this.firstVisibleItem = ByFirstVisibleItem(this.activeGroup);
 			}
 
 			int wid, hei;
@@ -578,7 +578,7 @@ namespace Janus.Windows.ButtonBar
 				hei = 32;
 			}
 
-			if( this.hx == null )
+			if( this.firstVisibleItem == null )
 				return;
 
 			int cenetedX;
@@ -599,7 +599,7 @@ namespace Janus.Windows.ButtonBar
 			if( this.orientation == ButtonBarOrientation.Vertical )
 			{
 				maxWidth = this.clientArea.Width;
-				for( size3 = this.hx.Index; size3 < group.Items.Count; size3++ )
+				for( size3 = this.firstVisibleItem.Index; size3 < group.Items.Count; size3++ )
 				{
 					item1 = group.Items[size3];
 					if( item1.Visible )
@@ -631,10 +631,10 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				if( this.hx.Index > 0 )
+				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxY = this.hx.ClientArea.Top;
-					for( size4 = this.hx.Index - 1; size4 >= 0; size4-- )
+					maxY = this.firstVisibleItem.ClientArea.Top;
+					for( size4 = this.firstVisibleItem.Index - 1; size4 >= 0; size4-- )
 					{
 						iter = group.Items[size4];
 						if( iter.Visible )
@@ -679,7 +679,7 @@ namespace Janus.Windows.ButtonBar
 
 				int height = this.clientArea.Top;
 				height += (maxHeight - hei - maxY )/2;
-				for( size2 = this.hx.Index; size2 < group.Items.Count; size2++ )
+				for( size2 = this.firstVisibleItem.Index; size2 < group.Items.Count; size2++ )
 				{
 					iter = group.Items[size2];
 					if( iter.Visible )
@@ -710,10 +710,10 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				if( this.hx.Index > 0 )
+				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxX = this.hx.ClientArea.Left;
-					for( minX = this.hx.Index - 1; minX >= 0; minX-- )
+					maxX = this.firstVisibleItem.ClientArea.Left;
+					for( minX = this.firstVisibleItem.Index - 1; minX >= 0; minX-- )
 					{
 						item1 = group.Items[minX];
 						if( item1.Visible )
@@ -759,7 +759,7 @@ namespace Janus.Windows.ButtonBar
 			if( group == null || group.Container )
 				return;
 
-			ButtonBarFormatStyle f1 = backStyle.GetStyle(js);
+			ButtonBarFormatStyle f1 = backStyle.GetStyle(itemsFormatStyle);
 			ButtonBarFormatStyle f2 = f1.GetStyle(group.FormatStyle);
 			ButtonBarFormatStyle f3, f4;
 			if( group.Items.Count > 0 && group.Visible )
@@ -777,18 +777,18 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				int maxX;
-				// Layout starts at hx's top when hx is visible, else at clientArea.Top.
-				if( this.hx == null || !this.hx.Visible )
+				// Layout starts at firstVisibleItem's top when firstVisibleItem is visible, else at clientArea.Top.
+				if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 				{
-					this.hx = ByFirstVisibleItem(this.activeGroup);
+					this.firstVisibleItem = ByFirstVisibleItem(this.activeGroup);
 					maxX = this.clientArea.Top;
 				}
 				else
 				{
-					maxX = this.hx.ClientArea.Top;
+					maxX = this.firstVisibleItem.ClientArea.Top;
 				}
 
-				if( this.hx == null )
+				if( this.firstVisibleItem == null )
 					return;
 
 				Font ft1;
@@ -800,13 +800,13 @@ namespace Janus.Windows.ButtonBar
 
 					int maxWidth, fnt1;
 					int wid;
-					for( maxWidth = this.hx.Index; maxWidth < group.Items.Count; maxWidth++ )
+					for( maxWidth = this.firstVisibleItem.Index; maxWidth < group.Items.Count; maxWidth++ )
 					{
 						ButtonBarItem number = group.Items[maxWidth];
 						if( number.Visible )
 						{
 							f4 = f2.GetStyle(number.FormatStyle);
-							f3 = f4.GetStyle(ju);
+							f3 = f4.GetStyle(hoverItemFormatStyle);
 							fnt1 = GetItemImageSize(number).Width + 9;
 							if( number.Text.Length > 0 )
 							{
@@ -828,11 +828,11 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 
-					// Items before hx stack upward from hx's top, one measured height each.
-					if( this.hx.Index > 0 )
+					// Items before firstVisibleItem stack upward from firstVisibleItem's top, one measured height each.
+					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.hx.ClientArea.Top;
-						for( wid = this.hx.Index - 1; wid >= 0; wid-- )
+						maxX = this.firstVisibleItem.ClientArea.Top;
+						for( wid = this.firstVisibleItem.Index - 1; wid >= 0; wid-- )
 						{
 							ButtonBarItem size = group.Items[wid];
 							if( size.Visible )
@@ -872,8 +872,8 @@ namespace Janus.Windows.ButtonBar
 						hei = 32;
 						size2 = 32;
 					}
-					int hei2 = ( this.gm.Width - hei ) / 2;
-					// The +2 cancels the Inflate(2, 2) below, so hx keeps its earlier
+					int hei2 = ( this.workArea.Width - hei ) / 2;
+					// The +2 cancels the Inflate(2, 2) below, so firstVisibleItem keeps its earlier
 					// ClientArea.Top. From clientArea.Top, +10 leaves an 8 px top margin.
 					if( maxX == this.clientArea.Top )
 						maxX += 10;
@@ -889,7 +889,7 @@ namespace Janus.Windows.ButtonBar
 					Size size1 = Size.Empty;
 
 					int hei1;
-					for( hei1 = this.hx.Index; hei1 < group.Items.Count; hei1++ )
+					for( hei1 = this.firstVisibleItem.Index; hei1 < group.Items.Count; hei1++ )
 					{
 						tempVisibleItem = group.Items[hei1];
 						if( tempVisibleItem.Visible )
@@ -900,7 +900,7 @@ namespace Janus.Windows.ButtonBar
 							hei = size1.Width;
 							size2 = size1.Height;
 
-							hei2 = ( this.gm.Width - hei ) / 2;
+							hei2 = ( this.workArea.Width - hei ) / 2;
 
 							rect1 = new Rectangle( hei2, maxX, hei, size2 );
 							rect1.Inflate( 2, 2 );
@@ -924,10 +924,10 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 
-					if( this.hx.Index > 0 )
+					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.hx.ClientArea.Top;
-						for( int size = this.hx.Index - 1; size >= 0; size-- )
+						maxX = this.firstVisibleItem.ClientArea.Top;
+						for( int size = this.firstVisibleItem.Index - 1; size >= 0; size-- )
 						{
 							tempVisibleItem = group.Items[size];
 							if( tempVisibleItem.Visible )
@@ -937,7 +937,7 @@ namespace Janus.Windows.ButtonBar
 								hei = size3.Width;
 								size2 = size3.Height;
 
-								hei2 = ( this.gm.Width - hei ) / 2;
+								hei2 = ( this.workArea.Width - hei ) / 2;
 
 								rect1 = new Rectangle( hei2, maxX, hei, size2 );
 								rect1.Inflate( 2, 2 );
@@ -973,14 +973,14 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Walks groups from the end and stops at the first selected group, so only groups after it get
-		/// headers. With none selected, every group gets one. Headers stack leftward from gm.Right,
+		/// headers. With none selected, every group gets one. Headers stack leftward from workArea.Right,
 		/// each as wide as its measured height.
 		/// </summary>
 		private void ArrangeGroups( Graphics g, ButtonBarFormatStyle backStyle )
 		{
-			int curr_y = this.gm.Top;
-			int posX = this.gm.Right;
-			int height = this.gm.Height;
+			int curr_y = this.workArea.Top;
+			int posX = this.workArea.Right;
+			int height = this.workArea.Height;
 			int maxWidth;
 			int min = this.groups.Count - 1;
 			// A hidden group gets an empty rectangle, and its container control is hidden.
@@ -999,7 +999,7 @@ namespace Janus.Windows.ButtonBar
 					// It is hidden here whatever its state.
 					if( iter.Container )
 					{
-						gp = true;
+						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
 							AddContainers( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
@@ -1019,14 +1019,14 @@ namespace Janus.Windows.ButtonBar
 				}
 				min--;
 			}
-			// clientArea ends where the headers begin, e.g. gm.Right 200 with two 22 px headers and
+			// clientArea ends where the headers begin, e.g. workArea.Right 200 with two 22 px headers and
 			// clientArea.Left 0 gives a width of 156.
 			clientArea.Width = posX - clientArea.Left;
 		}
 
 		private void ArrangeGroupsVertical( Graphics g, ButtonBarFormatStyle backStyle )
 		{
-			int curr_Bottom = this.gm.Bottom;
+			int curr_Bottom = this.workArea.Bottom;
 			int height = 0;
 			int min = this.groups.Count - 1;
 			while( min >= 0 )
@@ -1038,11 +1038,11 @@ namespace Janus.Windows.ButtonBar
 				{
 					height = this.MeasureGroupHeight( g, this.groups[min], backStyle );
 					curr_Bottom -= height;
-					Rectangle rect1 = new Rectangle( this.gm.Left, curr_Bottom, this.gm.Width, height );
+					Rectangle rect1 = new Rectangle( this.workArea.Left, curr_Bottom, this.workArea.Width, height );
 					this.groups[min].ViewRectangle = rect1;
 					if( iter.Container )
 					{
-						gp = true;
+						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
 							AddContainers( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
@@ -1063,7 +1063,7 @@ namespace Janus.Windows.ButtonBar
 				min--;
 			}
 
-			// Same rule bottom-up, e.g. gm.Bottom 300 with two 22 px headers gives clientArea a bottom of
+			// Same rule bottom-up, e.g. workArea.Bottom 300 with two 22 px headers gives clientArea a bottom of
 			// 256.
 			clientArea.Height = curr_Bottom - clientArea.Top;
 		}
@@ -1084,7 +1084,7 @@ namespace Janus.Windows.ButtonBar
 				if( headerGroupVisible != value )
 				{
 					headerGroupVisible = value;
-					RefreshLayout( false );
+					a(false);
 				}
 			}
 		}

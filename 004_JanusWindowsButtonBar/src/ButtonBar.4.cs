@@ -27,13 +27,13 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private void c(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
-			int left = this.gm.Left;
-			int top = this.gm.Top;
-			int height = this.gm.Height;
+			int left = this.workArea.Left;
+			int top = this.workArea.Top;
+			int height = this.workArea.Height;
 
 			// At the end, d() is called on style only when a returned an object other than
 			// formatStyle.
-			ButtonBarFormatStyle style = formatStyle.a(jq);
+			ButtonBarFormatStyle style = formatStyle.a(groupsFormatStyle);
 
 
 			int arrowWidth = System.Windows.Forms.SystemInformation.HorizontalScrollBarArrowWidth;
@@ -54,7 +54,7 @@ namespace Janus.Windows.ButtonBar
 
 						if (group.Container)
 						{
-							gp = true;
+							hasContainerGroups = true;
 							if (group.ContainerControl == null)
 							{
 								f(group);
@@ -76,7 +76,7 @@ namespace Janus.Windows.ButtonBar
 						if (group.Selected && group.lk != (this.groups.Count - 1))
 						{
 							clientArea.X = group.Bounds.Right;
-							clientArea.Height = gm.Height;
+							clientArea.Height = workArea.Height;
 							clientArea.Y = top;
 
 							this.a(graphics, style);
@@ -100,9 +100,9 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				// Without headerGroupVisible or without activeGroup, every group gets empty bounds and clientArea takes all of gm.
+				// Without headerGroupVisible or without activeGroup, every group gets empty bounds and clientArea takes all of workArea.
 				// The scroll buttons are then placed and the method returns early.
-				clientArea = gm;
+				clientArea = workArea;
 
 				foreach (ButtonBarGroup group in this.groups)
 				{
@@ -154,22 +154,22 @@ namespace Janus.Windows.ButtonBar
 
                 activeGroup.a(bounds);
 
-                primaryHelper.Location = new Point(activeGroup.Bounds.Left, gm.Top);
+                primaryHelper.Location = new Point(activeGroup.Bounds.Left, workArea.Top);
                 primaryHelper.Size = new Size(buttonSize, buttonSize);
                 primaryHelper.a(style.a(activeGroup.FormatStyle));
 
                 // p returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
-                // edge to gm.Right minus one button. Example: gm.Right 500, activeGroup right 120, button
+                // edge to workArea.Right minus one button. Example: workArea.Right 500, activeGroup right 120, button
                 // 30 gives clientArea.X 120, width 350 and secondaryHelper at x 470.
                 ButtonBarGroup nextGroup = p();
 
                 if (activeGroup == nextGroup)
                 {
-                    ji = true;
+                    activeGroupIsLast = true;
                     clientArea.X = activeGroup.Bounds.Right;
-                    clientArea.Width = gm.Right - clientArea.X - buttonSize;
+                    clientArea.Width = workArea.Right - clientArea.X - buttonSize;
                     clientArea.Y = top;
-                    clientArea.Height = gm.Height;
+                    clientArea.Height = workArea.Height;
 
                     secondaryHelper.Location = new Point(clientArea.Right, primaryHelper.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
@@ -185,7 +185,7 @@ namespace Janus.Windows.ButtonBar
 
                     nextGroup.a(bounds);
 
-                    secondaryHelper.Location = new Point(nextGroup.Bounds.Left, gm.Top);
+                    secondaryHelper.Location = new Point(nextGroup.Bounds.Left, workArea.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
                     secondaryHelper.a(style.a(groups[activeGroup.lk + 1].FormatStyle));
                 }
@@ -195,9 +195,9 @@ namespace Janus.Windows.ButtonBar
                 if (activeGroup.lk == (this.groups.Count - 1))
                 {
                     clientArea.X = activeGroup.Bounds.Right;
-                    clientArea.Width = gm.Width - clientArea.X;
-                    clientArea.Y = gm.Top;
-                    clientArea.Height = gm.Height;
+                    clientArea.Width = workArea.Width - clientArea.X;
+                    clientArea.Y = workArea.Top;
+                    clientArea.Height = workArea.Height;
                 }
 
                 primaryHelper.Location = new Point(clientArea.Left + 5, clientArea.Top + 6);
@@ -301,10 +301,10 @@ namespace Janus.Windows.ButtonBar
                     {
                         BorderFlags bf = BorderFlags.Bottom;
 
-                        // Top border only when z() is None and primaryHelper is flush with gm.Top.
+                        // Top border only when z() is None and primaryHelper is flush with workArea.Top.
                         if (z() == BorderStyle.None)
                         {
-                            if (primaryHelper.Bounds.Top == gm.Top)
+                            if (primaryHelper.Bounds.Top == workArea.Top)
                             {
                                 bf = bf | BorderFlags.Top;
                             }
@@ -328,9 +328,9 @@ namespace Janus.Windows.ButtonBar
                         {
                             bf = bf | BorderFlags.Right;
                         }
-                        // Both branches add Bottom. It is left off only when secondaryHelper reaches gm.Bottom
+                        // Both branches add Bottom. It is left off only when secondaryHelper reaches workArea.Bottom
                         // and z() is Flat.
-                        if (this.secondaryHelper.Bounds.Bottom != gm.Bottom)
+                        if (this.secondaryHelper.Bounds.Bottom != workArea.Bottom)
                         {
                             bf |= BorderFlags.Bottom;
                         }
@@ -379,7 +379,7 @@ namespace Janus.Windows.ButtonBar
 
 						if (z() == BorderStyle.None)
 						{
-							if (primaryHelper.Bounds.Left == gm.Left)
+							if (primaryHelper.Bounds.Left == workArea.Left)
 							{
 								bf = bf | BorderFlags.Left;
 							}
@@ -399,9 +399,9 @@ namespace Janus.Windows.ButtonBar
 						{
 							bf = bf | BorderFlags.Top;
 						}
-						// Right is left off only when secondaryHelper ends at gm.Right and z() is Flat. In
+						// Right is left off only when secondaryHelper ends at workArea.Right and z() is Flat. In
 						// horizontal mode both buttons always get Bottom.
-						if (this.secondaryHelper.Bounds.Right != gm.Right)
+						if (this.secondaryHelper.Bounds.Right != workArea.Right)
 						{
 							bf |= BorderFlags.Right;
 						}
@@ -431,14 +431,14 @@ namespace Janus.Windows.ButtonBar
 		// Draws the ButtonBar.
 		private void d(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
-			// ji and gp are cleared on every pass. gp becomes true when a visible group has
-			// Container set. ji becomes true only when activeGroup is the last visible group in RightBottom
+			// activeGroupIsLast and hasContainerGroups are cleared on every pass. hasContainerGroups becomes true when a visible group has
+			// Container set. activeGroupIsLast becomes true only when activeGroup is the last visible group in RightBottom
 			// mode.
 			try
 			{
-                ji = false;
-				int top = this.gm.Top;
-                gp = false;
+                activeGroupIsLast = false;
+				int top = this.workArea.Top;
+                hasContainerGroups = false;
 				
 
 			    if (this.Orientation == ButtonBarOrientation.Horizontal)
@@ -447,7 +447,7 @@ namespace Janus.Windows.ButtonBar
                     return;
 			    }
 
-				ButtonBarFormatStyle baseStyle = formatStyle.a(jq);
+				ButtonBarFormatStyle baseStyle = formatStyle.a(groupsFormatStyle);
 
 
 				int arrowHeight = System.Windows.Forms.SystemInformation.VerticalScrollBarArrowHeight;
@@ -472,12 +472,12 @@ namespace Janus.Windows.ButtonBar
 								groupStyle.d();
 							}
 
-							Rectangle r = new Rectangle(this.gm.Left, top, this.gm.Width, groupHeight);
+							Rectangle r = new Rectangle(this.workArea.Left, top, this.workArea.Width, groupHeight);
 							group.a(r);
 
 							if (group.Container)
 							{
-								gp = true;
+								hasContainerGroups = true;
 								if (group.ContainerControl == null)
 								{
 									f(group);
@@ -496,8 +496,8 @@ namespace Janus.Windows.ButtonBar
 							// unless it is last, and leave later groups to b(graphics, baseStyle).
 							if (group.Selected && group.Index != (this.groups.Count - 1))
 							{
-								this.clientArea.X = this.gm.Left;
-								this.clientArea.Width = this.gm.Width;
+								this.clientArea.X = this.workArea.Left;
+								this.clientArea.Width = this.workArea.Width;
 								this.clientArea.Y = group.Bounds.Bottom;
 
 								this.b(graphics, baseStyle);
@@ -523,7 +523,7 @@ namespace Janus.Windows.ButtonBar
 				}
                 else {
 
-                    this.clientArea = this.gm;
+                    this.clientArea = this.workArea;
                     foreach (ButtonBarGroup group in this.groups)
                     {
                         group.a(Rectangle.Empty);
@@ -587,14 +587,14 @@ namespace Janus.Windows.ButtonBar
 
                     if (activeGroup == nextGroup) // Is this group the last visible group
                     {
-                        ji = true;
-                        clientArea.X = this.gm.Left;
-                        clientArea.Width = this.gm.Width;
+                        activeGroupIsLast = true;
+                        clientArea.X = this.workArea.Left;
+                        clientArea.Width = this.workArea.Width;
                         clientArea.Y = activeGroup.Bounds.Bottom;
-                        // clientArea stops one button above gm.Bottom so secondaryHelper fits below it. With gm.Bottom
+                        // clientArea stops one button above workArea.Bottom so secondaryHelper fits below it. With workArea.Bottom
                         // 400, clientArea.Top 100 and a 24 px button, clientArea.Height is 276 and secondaryHelper sits at y
                         // 376.
-                        clientArea.Height = gm.Bottom - clientArea.Top - buttonSize;
+                        clientArea.Height = workArea.Bottom - clientArea.Top - buttonSize;
 
                         secondaryHelper.Location = new Point(this.primaryHelper.Left, clientArea.Bottom);
                         secondaryHelper.Size = new Size(buttonSize, buttonSize);
@@ -619,10 +619,10 @@ namespace Janus.Windows.ButtonBar
 
                     if (activeGroup == lastGroup) // Is this group the last visible group
                     {
-                        this.clientArea.X = this.gm.Left;
-                        this.clientArea.Width = this.gm.Width;
+                        this.clientArea.X = this.workArea.Left;
+                        this.clientArea.Width = this.workArea.Width;
                         this.clientArea.Y = top;
-                        this.clientArea.Height = this.gm.Bottom - this.clientArea.Top;
+                        this.clientArea.Height = this.workArea.Bottom - this.clientArea.Top;
                     }
 
                     this.primaryHelper.Location = new Point(clientArea.Right - (barWidth + 5), clientArea.Top + 6);
@@ -726,7 +726,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="e">Provides data related to the drag event such as the screen coordinates of the mouse position, the data being dragged, and its format, the current state of the SHIFT, CTRL, and ALT keys.</param>
 		protected override void OnDragDrop(DragEventArgs e)
 		{
-			if (hd || (activeGroup.Container && dragItem != null))
+			if (dragNoMove || (activeGroup.Container && dragItem != null))
 			{
 				base.OnDragDrop(e);
 				return;
@@ -745,19 +745,19 @@ namespace Janus.Windows.ButtonBar
 
 			bool middle = true;
 
-			// middle is false for InvertedRect and for horizontal LargeIcons with hx set. It
-			// controls the drop - 1 adjustment and the use of hb below.
+			// middle is false for InvertedRect and for horizontal LargeIcons with firstVisibleItem set. It
+			// controls the drop - 1 adjustment and the use of dropAfterItem below.
 			if (this.DragStyle == DragStyle.InvertedRect)
 			{
 				middle = false;
 			}
 
-			if (orientation == ButtonBarOrientation.Horizontal && activeGroup.View == ButtonBarView.LargeIcons && hx != null)
+			if (orientation == ButtonBarOrientation.Horizontal && activeGroup.View == ButtonBarView.LargeIcons && firstVisibleItem != null)
 			{
 				middle = false;
-				if (dragItem.ms < hx.ms)
+				if (dragItem.ms < firstVisibleItem.ms)
 				{
-					hx = b(hx.ms);
+					firstVisibleItem = b(firstVisibleItem.ms);
 				}
 			}
 
@@ -779,7 +779,7 @@ namespace Janus.Windows.ButtonBar
 					if (targetItem != null)
 					{
 						int drag = dragItem.ms;
-						int drop2 = hx.ms;
+						int drop2 = firstVisibleItem.ms;
 						int drop = targetItem.ms;
 
 						ButtonBarGroup sourceGroup = dragItem.mp.a();
@@ -803,9 +803,9 @@ namespace Janus.Windows.ButtonBar
 						{
 							if ((targetItem == oldItem) && middle != false)
 							{
-								// When the target is i(activeGroup), hb decides whether dragItem goes after the
+								// When the target is i(activeGroup), dropAfterItem decides whether dragItem goes after the
 								// target (drop + 1) or before it.
-								if (hb == false)
+								if (dropAfterItem == false)
 								{
 									activeGroup.Items.Insert(drop, dragItem);
 								}
@@ -819,54 +819,54 @@ namespace Janus.Windows.ButtonBar
 								activeGroup.Items.Insert(drop, dragItem);
 							}
 
-							if (targetItem == this.hx)
+							if (targetItem == this.firstVisibleItem)
 							{
-								this.hx = dragItem;
+								this.firstVisibleItem = dragItem;
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.hx.h(targetItem.c().Top);
+									this.firstVisibleItem.h(targetItem.c().Top);
 								}
 								else
 								{
-									this.hx.g(targetItem.c().Left);
+									this.firstVisibleItem.g(targetItem.c().Left);
 								}
 							}
-							else if (dragItem == hx)
+							else if (dragItem == firstVisibleItem)
 							{
-								// drop2 was read before the remove and insert, so hx becomes
-								// whatever item now sits at hx's old index.
-								hx = activeGroup.Items[drop2];
+								// drop2 was read before the remove and insert, so firstVisibleItem becomes
+								// whatever item now sits at firstVisibleItem's old index.
+								firstVisibleItem = activeGroup.Items[drop2];
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.hx.h(this.dragItem.c().Top);
+									this.firstVisibleItem.h(this.dragItem.c().Top);
 								}
 								else
 								{
-									this.hx.g(this.dragItem.c().Left);
+									this.firstVisibleItem.g(this.dragItem.c().Left);
 								}
 							}
 						}
 						else
 						{
-							if (targetItem.ms == oldItem.ms && hb == true)
+							if (targetItem.ms == oldItem.ms && dropAfterItem == true)
 							{
 								activeGroup.Items.Insert(drop + 1, dragItem);
-								this.hb = false;
+								this.dropAfterItem = false;
 							}
 							else
 							{
 								activeGroup.Items.Insert(drop, dragItem);
 							}
-							if (targetItem == hx)
+							if (targetItem == firstVisibleItem)
 							{
-								hx = activeGroup.Items[drop2];
+								firstVisibleItem = activeGroup.Items[drop2];
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.hx.h(targetItem.c().Top);
+									this.firstVisibleItem.h(targetItem.c().Top);
 								}
 								else
 								{
-									this.hx.g(targetItem.c().Left);
+									this.firstVisibleItem.g(targetItem.c().Left);
 								}
 							}
 						}
@@ -874,8 +874,8 @@ namespace Janus.Windows.ButtonBar
 					else
 					{
 						// Dropping inside clientArea but not on an item appends dragItem to the end of activeGroup's
-						// items and clears hx.
-						this.hx = null;
+						// items and clears firstVisibleItem.
+						this.firstVisibleItem = null;
 
 						ButtonBarGroup sourceGroup = this.dragItem.mp.a();
 						sourceGroup.Items.Remove(this.dragItem);
@@ -883,13 +883,13 @@ namespace Janus.Windows.ButtonBar
 						activeGroup.Items.Add(this.dragItem);
 					}
 
-					if (this.gy != -1)
+					if (this.dropButtonIndex != -1)
 					{
 						this.a(null, (ButtonBarGroup)null);
 					}
 				}
 			}
-			else if (ib != null)
+			else if (dragGroup != null)
 			{
 				ButtonBarGroup targetGroup = b(point.X, point.Y);
 				if (targetGroup != null)
@@ -901,21 +901,21 @@ namespace Janus.Windows.ButtonBar
 					int targetIndex = targetGroup.lk;
 
 					// Selected is captured before the remove and insert and set again afterwards.
-					if (ib.Selected)
+					if (dragGroup.Selected)
 					{
 						wasSelected = true;
 					}
 
 					groups.mj = false;		//dont raise events while removing and inserting the object
-					groups.Remove(ib);
-					groups.Insert(targetIndex, ib);
+					groups.Remove(dragGroup);
+					groups.Insert(targetIndex, dragGroup);
 					groups.mj = true;
 
 					if (wasSelected)
 					{
-						ib.Selected = true;
+						dragGroup.Selected = true;
 					}
-					this.hx = null;
+					this.firstVisibleItem = null;
 				}
 			}
 
@@ -1290,7 +1290,7 @@ namespace Janus.Windows.ButtonBar
 		private void a(System.Drawing.Graphics graphics, int index)
 		{
 			int position = 0;
-			int oldLeft = this.gv;
+			int oldLeft = this.dropLineStart;
 			bool noHorzo = false;
 
 			// In horizontal LargeIcons view the line is vertical, so positions are X values;
@@ -1300,8 +1300,8 @@ namespace Janus.Windows.ButtonBar
 				noHorzo = true;
 			}
 
-			// When hx is at index and hb is false, the line sits 8 px inside clientArea's leading edge.
-			if (index == hx.ms && !hb)
+			// When firstVisibleItem is at index and dropAfterItem is false, the line sits 8 px inside clientArea's leading edge.
+			if (index == firstVisibleItem.ms && !dropAfterItem)
 			{
 				if (!noHorzo)
 				{
@@ -1316,7 +1316,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (!noHorzo)
 				{
-					if (!hb)
+					if (!dropAfterItem)
 					{
 						Rectangle bounds = this.activeGroup.Items[index].c();
 
@@ -1325,8 +1325,8 @@ namespace Janus.Windows.ButtonBar
 						// Horizontal SmallIcons draws it 3 px above the item's bottom.
 						if (this.activeGroup.View == ButtonBarView.SmallIcons)
 						{
-							this.gv = bounds.Left + 3;
-							this.gw = bounds.Right - 3;
+							this.dropLineStart = bounds.Left + 3;
+							this.dropLineEnd = bounds.Right - 3;
 							if (orientation == ButtonBarOrientation.Horizontal)
 							{
 								position = bounds.Bottom - 3;
@@ -1345,14 +1345,14 @@ namespace Janus.Windows.ButtonBar
 							Rectangle bounds = this.activeGroup.Items[index].c();
 							position = bounds.Bottom;
 
-							this.gv = bounds.Left + 3;
-							this.gw = bounds.Right - 3;
+							this.dropLineStart = bounds.Left + 3;
+							this.dropLineEnd = bounds.Right - 3;
 						}
 					}
 				}
 				else
 				{
-					if (!hb)
+					if (!dropAfterItem)
 					{
 						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
@@ -1376,63 +1376,63 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 			}
-			else if (this.gu != -1)
+			else if (this.dropLinePosition != -1)
 			{
 				if (!noHorzo)
 				{
-					// The erased strip is 20 px, starting 8 px before gu, and gu is clamped so the
-					// strip never starts before clientArea. With clientArea.Top 100 and gu 103, the strip covers
+					// The erased strip is 20 px, starting 8 px before dropLinePosition, and dropLinePosition is clamped so the
+					// strip never starts before clientArea. With clientArea.Top 100 and dropLinePosition 103, the strip covers
 					// 100 to 120.
-					if (this.gu - 8 < this.clientArea.Top)
+					if (this.dropLinePosition - 8 < this.clientArea.Top)
 					{
-						this.gu = this.clientArea.Top + 8;
+						this.dropLinePosition = this.clientArea.Top + 8;
 					}
-					this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.gu - 8, this.clientArea.Width, 20));
+					this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.dropLinePosition - 8, this.clientArea.Width, 20));
 				}
 				else
 				{
-					if (this.gu - 8 < this.clientArea.Left)
+					if (this.dropLinePosition - 8 < this.clientArea.Left)
 					{
-						this.gu = this.clientArea.Left + 8;
+						this.dropLinePosition = this.clientArea.Left + 8;
 					}
-					this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.clientArea.Top, 20, this.clientArea.Height));
+					this.Invalidate(new System.Drawing.Rectangle(this.dropLinePosition - 8, this.clientArea.Top, 20, this.clientArea.Height));
 				}
-				this.gu = -1;
+				this.dropLinePosition = -1;
 				return;
 			}
 
-			// When the position or gv has changed and a line is already drawn (gu not -1), this
-			// call only erases the old strip, resets gu to -1 and returns. The new line is drawn
-			// on the next call, once gu is -1.
-			if (this.gu != position || this.gv != oldLeft)
+			// When the position or dropLineStart has changed and a line is already drawn (dropLinePosition not -1), this
+			// call only erases the old strip, resets dropLinePosition to -1 and returns. The new line is drawn
+			// on the next call, once dropLinePosition is -1.
+			if (this.dropLinePosition != position || this.dropLineStart != oldLeft)
 			{
-				if (this.gu != -1)
+				if (this.dropLinePosition != -1)
 				{
 					if (!noHorzo)
 					{
-						if (this.gu - 8 < this.clientArea.Top)
+						if (this.dropLinePosition - 8 < this.clientArea.Top)
 						{
-							this.gu = this.clientArea.Top + 8;
+							this.dropLinePosition = this.clientArea.Top + 8;
 						}
-						this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.gu - 8, this.clientArea.Width, 20));
+						this.Invalidate(new System.Drawing.Rectangle(this.clientArea.Left, this.dropLinePosition - 8, this.clientArea.Width, 20));
 					}
 					else
 					{
-						if (this.gu - 8 < this.clientArea.Left)
+						if (this.dropLinePosition - 8 < this.clientArea.Left)
 						{
-							this.gu = this.clientArea.Left + 8;
+							this.dropLinePosition = this.clientArea.Left + 8;
 						}
-						this.Invalidate(new System.Drawing.Rectangle(this.gu - 8, this.clientArea.Top, 20, this.clientArea.Height));
+						this.Invalidate(new System.Drawing.Rectangle(this.dropLinePosition - 8, this.clientArea.Top, 20, this.clientArea.Height));
 					}
-					this.gu = -1;
+					this.dropLinePosition = -1;
 					return;
 				}
 
 				// A computed position of 0 draws nothing.
 				if (position != 0)
 				{
-					this.gu = position;
-					this.b(graphics, this.gu, false);
+					this.dropLinePosition = position;
+					this.b(graphics, this.dropLinePosition, false);
 				}
 			}
 		}

@@ -25,9 +25,9 @@ namespace Janus.Windows.ButtonBar
 				ownsGraphics = true;
 			}
 			// The previously highlighted group is un-highlighted before the new one is drawn.
-			if (gy != -1)
+			if (dropButtonIndex != -1)
 			{
-				Rectangle bounds = groups[gy].Bounds;
+				Rectangle bounds = groups[dropButtonIndex].Bounds;
 				if (!a(ThemedArea.Groups))
 					this.a(graphics, bounds);
 				else
@@ -37,10 +37,10 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 			if (group == null)
-				gy = -1;
+				dropButtonIndex = -1;
 			else
 			{
-				gy = group.lk;
+				dropButtonIndex = group.lk;
 				this.a(graphics, group.Bounds);
 			}
 			if (!ownsGraphics)
@@ -52,9 +52,9 @@ namespace Janus.Windows.ButtonBar
 		private void a(Graphics graphics, ButtonBarItem item)
 		{
 			Rectangle bounds;
-			if (gx != -1)
+			if (dropItemIndex != -1)
 			{
-				bounds = activeGroup.Items[gx].c();
+				bounds = activeGroup.Items[dropItemIndex].c();
 				if (!a(ThemedArea.Items))
 				{
 					// The width is clipped so the inverted rectangle stops at the right edge of
@@ -66,18 +66,18 @@ namespace Janus.Windows.ButtonBar
 				else
 				{
 					// In themed mode the highlight is removed by repainting instead of by
-					// re-inverting, and gx is cleared before that repaint.
-					gx = -1;
+					// re-inverting, and dropItemIndex is cleared before that repaint.
+					dropItemIndex = -1;
 					Invalidate(bounds);
 					Update();
 				}
 			}
 			if (item == null)
 			{
-				gx = -1;
+				dropItemIndex = -1;
 				return;
 			}
-			gx = item.ms;
+			dropItemIndex = item.ms;
 			bounds = item.c();
 			if (bounds.Right > clientArea.Right)
 				bounds.Width = clientArea.Right - bounds.Left;
@@ -103,13 +103,13 @@ namespace Janus.Windows.ButtonBar
 				customSelectedItemBrush.Dispose();
 				customSelectedItemBrush = null;
 			}
-			hb = false;
-			gy = -1;
-			gu = -1;
-			ha = true;
-			ib = null;
+			dropAfterItem = false;
+			dropButtonIndex = -1;
+			dropLinePosition = -1;
+			dragPending = true;
+			dragGroup = null;
 			dragItem = null;
-			if (selectedItem != null && !gg)
+			if (selectedItem != null && !keepSelection)
 				selectedItem.nk = ItemState.Normal;
 			Invalidate();
 		}
@@ -141,41 +141,41 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnDragLeave(EventArgs e)
 		{
 			base.OnDragLeave(e);
-			if (dragAppearance == DragMode.AutomaticNoMove || hd)
+			if (dragAppearance == DragMode.AutomaticNoMove || dragNoMove)
 				return;
-			if (gu != -1)
+			if (dropLinePosition != -1)
 			{
 				ButtonBarItem lastItem = i(activeGroup);
 				if (orientation == ButtonBarOrientation.Horizontal && (activeGroup.View == ButtonBarView.LargeIcons || lastItem == null))
 				{
-					// The marker strip is 15 px wide and centred on gu (gu-8 to gu+6). gu is
-					// clamped so the strip never starts before clientArea, so gu = clientArea.Left+3 becomes
+					// The marker strip is 15 px wide and centred on gu (dropLinePosition-8 to dropLinePosition+6). dropLinePosition is
+					// clamped so the strip never starts before clientArea, so dropLinePosition = clientArea.Left+3 becomes
 					// clientArea.Left+8.
-					if (gu - 8 < clientArea.Left)
-						gu = clientArea.Left + 8;
-					Invalidate(new Rectangle(gu - 8, clientArea.Top, 15, clientArea.Height));
+					if (dropLinePosition - 8 < clientArea.Left)
+						dropLinePosition = clientArea.Left + 8;
+					Invalidate(new Rectangle(dropLinePosition - 8, clientArea.Top, 15, clientArea.Height));
 				}
 				else
 				{
-					if (gu - 8 < clientArea.Top)
-						gu = clientArea.Top + 8;
-					Invalidate(new Rectangle(clientArea.Left, gu - 8, clientArea.Width, 15));
+					if (dropLinePosition - 8 < clientArea.Top)
+						dropLinePosition = clientArea.Top + 8;
+					Invalidate(new Rectangle(clientArea.Left, dropLinePosition - 8, clientArea.Width, 15));
 				}
-				gu = -1;
+				dropLinePosition = -1;
 			}
-			if (gx != -1)
+			if (dropItemIndex != -1)
 				this.a(null, (ButtonBarItem)null);
-			if (gy != -1)
+			if (dropButtonIndex != -1)
 				this.a(null, (ButtonBarGroup)null);
 			if (timer.Enabled)
 			{
 				timer.Stop();
 				timer.Dispose();
-				gb = false;
-				gc = false;
-				ge = false;
-				gd = false;
-				gh = null;
+				autoScrolling = false;
+				groupSwitchPending = false;
+				autoScrollingUp = false;
+				autoScrollingDown = false;
+				dragTargetGroup = null;
 			}
 		}
 
@@ -210,20 +210,20 @@ namespace Janus.Windows.ButtonBar
 
 		private void d(int x, int y)
 		{
-			if (dragAppearance == DragMode.AutomaticNoMove || hd)
+			if (dragAppearance == DragMode.AutomaticNoMove || dragNoMove)
 				return;
 			Point point = new Point(x, y);
 			if (!clientArea.Contains(point))
 			{
-				if (gb && timer.Enabled)
+				if (autoScrolling && timer.Enabled)
 				{
 					timer.Stop();
 					timer.Dispose();
-					gb = false;
-					gc = false;
-					ge = false;
-					gd = false;
-					gh = null;
+					autoScrolling = false;
+					groupSwitchPending = false;
+					autoScrollingUp = false;
+					autoScrollingDown = false;
+					dragTargetGroup = null;
 				}
 				ButtonBarGroup targetGroup = this.b(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
@@ -232,22 +232,22 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!Object.ReferenceEquals(targetGroup, activeGroup) && targetGroup != null)
 					{
-						if (gy != targetGroup.lk)
+						if (dropButtonIndex != targetGroup.lk)
 							this.a(graphics, targetGroup);
 						// Hovering over another group for 400 ms switches to it while dragging an
 						// item. Auto-scroll below uses a faster 100 ms tick.
 						timer.Interval = 400;
-						gh = targetGroup;
-						gc = true;
+						dragTargetGroup = targetGroup;
+						groupSwitchPending = true;
 						timer.Start();
 					}
 				}
-				else if (ib != null && !Object.ReferenceEquals(ib, targetGroup) && targetGroup != null)
+				else if (dragGroup != null && !Object.ReferenceEquals(dragGroup, targetGroup) && targetGroup != null)
 				{
-					if (targetGroup.lk != gy)
+					if (targetGroup.lk != dropButtonIndex)
 						this.a(graphics, targetGroup);
 				}
-				else if (Object.ReferenceEquals(ib, targetGroup) && gy != -1)
+				else if (Object.ReferenceEquals(dragGroup, targetGroup) && dropButtonIndex != -1)
 					this.a(graphics, (ButtonBarGroup)null);
 				graphics.Dispose();
 				graphics = null;
@@ -255,16 +255,16 @@ namespace Janus.Windows.ButtonBar
 			}
 			if (dragItem != null && !activeGroup.Container)
 			{
-				if (timer.Enabled && gc)
+				if (timer.Enabled && groupSwitchPending)
 				{
 					this.a(null, (ButtonBarItem)null);
 					timer.Stop();
 					timer.Dispose();
-					gb = false;
-					gc = false;
-					ge = false;
-					gd = false;
-					gh = null;
+					autoScrolling = false;
+					groupSwitchPending = false;
+					autoScrollingUp = false;
+					autoScrollingDown = false;
+					dragTargetGroup = null;
 				}
 				int scrollDirection = c(point.X, point.Y);
 				if (scrollDirection == 2)
@@ -273,8 +273,8 @@ namespace Janus.Windows.ButtonBar
 					{
 						this.a(null, (ButtonBarItem)null);
 						timer.Interval = 100;
-						ge = true;
-						gb = true;
+						autoScrollingUp = true;
+						autoScrolling = true;
 						timer.Start();
 					}
 				}
@@ -284,17 +284,17 @@ namespace Janus.Windows.ButtonBar
 					{
 						this.a(null, (ButtonBarItem)null);
 						timer.Interval = 100;
-						gd = true;
-						gb = true;
+						autoScrollingDown = true;
+						autoScrolling = true;
 						timer.Start();
 					}
 				}
 				else if (timer.Enabled)
 				{
-					gb = false;
-					gc = false;
-					ge = false;
-					gd = false;
+					autoScrolling = false;
+					groupSwitchPending = false;
+					autoScrollingUp = false;
+					autoScrollingDown = false;
 					timer.Stop();
 					timer.Dispose();
 				}
@@ -320,16 +320,16 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 				Graphics graphics = CreateGraphics();
-				if (gy != activeGroup.lk)
+				if (dropButtonIndex != activeGroup.lk)
 					this.a(graphics, activeGroup);
 				if (targetItem != null && !Object.ReferenceEquals(targetItem, dragItem))
 				{
 					int bottom = targetItem.b().Bottom;
 					if (activeGroup.View == ButtonBarView.SmallIcons || selectionArea == SelectionArea.FullItem)
 						bottom = targetItem.c().Bottom;
-					if (gf == DragStyle.InvertedRect)
+					if (dragStyle == DragStyle.InvertedRect)
 					{
-						if (targetItem.ms != gx)
+						if (targetItem.ms != dropItemIndex)
 							this.a(graphics, targetItem);
 					}
 					else if (bottom <= clientArea.Bottom)
@@ -344,19 +344,19 @@ namespace Janus.Windows.ButtonBar
 							{
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									// The upper half of the last item inserts before it (hb
-									// false), and the lower half inserts after it (hb true). For
+									// The upper half of the last item inserts before it (dropAfterItem
+									// false), and the lower half inserts after it (dropAfterItem true). For
 									// example, Top 100 and bottom 120 give half 10, so y 110
 									// inserts before it.
 									int half = (bottom - targetItem.c().Top) / 2;
 									if (point.Y <= targetItem.c().Top + half)
 									{
-										hb = false;
+										dropAfterItem = false;
 										this.a(graphics, index);
 									}
 									else
 									{
-										hb = true;
+										dropAfterItem = true;
 										this.a(graphics, index);
 									}
 								}
@@ -365,28 +365,28 @@ namespace Janus.Windows.ButtonBar
 									int half = targetItem.c().Width / 2;
 									if (point.X <= targetItem.c().Left + half)
 									{
-										hb = false;
+										dropAfterItem = false;
 										this.a(graphics, index);
 									}
 									else
 									{
-										hb = true;
+										dropAfterItem = true;
 										this.a(graphics, index);
 									}
 								}
 							}
 							else
 							{
-								hb = false;
+								dropAfterItem = false;
 								this.a(graphics, index);
 							}
 						}
 						else if (targetItem.ms == lastItem.ms)
 						{
-							hb = true;
+							dropAfterItem = true;
 							this.a(graphics, index);
 						}
-						else if (gu != -1)
+						else if (dropLinePosition != -1)
 							this.a(graphics, -1);
 					}
 				}
@@ -402,7 +402,7 @@ namespace Janus.Windows.ButtonBar
 				graphics.Dispose();
 				return;
 			}
-			if (gy != -1)
+			if (dropButtonIndex != -1)
 				this.a(null, (ButtonBarGroup)null);
 		}
 
@@ -427,19 +427,19 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnQueryContinueDrag(QueryContinueDragEventArgs e)
 		{
 			// When the drag finishes or is cancelled, the dragged item returns to Normal. The
-			// exception is when it is the selected item and gg keeps it shown as selected.
+			// exception is when it is the selected item and keepSelection keeps it shown as selected.
 			if (e.Action != DragAction.Continue && dragItem != null)
 			{
-				if (!Object.ReferenceEquals(dragItem, selectedItem) || !gg)
+				if (!Object.ReferenceEquals(dragItem, selectedItem) || !keepSelection)
 					dragItem.nk = ItemState.Normal;
-				hl = null;
+				pressedItem = null;
 				return;
 			}
 			base.OnQueryContinueDrag(e);
 			Point point = System.Windows.Forms.Cursor.Position;
 			point = PointToClient(point);
 			d(point.X, point.Y);
-			if (ha)
+			if (dragPending)
 			{
 				e.Action = DragAction.Cancel;
 				return;
@@ -448,11 +448,11 @@ namespace Janus.Windows.ButtonBar
 			// before cancelling.
 			if (e.EscapePressed)
 			{
-				if (gu != -1)
+				if (dropLinePosition != -1)
 					this.a(null, -1);
-				if (gx != -1)
+				if (dropItemIndex != -1)
 					this.a(null, (ButtonBarItem)null);
-				if (gy != -1)
+				if (dropButtonIndex != -1)
 					this.a(null, (ButtonBarGroup)null);
 				e.Action = DragAction.Cancel;
 			}
@@ -486,13 +486,13 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (showToolTips)
 				{
-					if (hc != null)
+					if (toolTip != null)
 					{
-						hc.Dispose();
-						hc = null;
+						toolTip.Dispose();
+						toolTip = null;
 					}
-					hc = new ToolTip();
-					hc.SetToolTip(this, toolTipText);
+					toolTip = new ToolTip();
+					toolTip.SetToolTip(this, toolTipText);
 				}
 			}
 		}
@@ -508,8 +508,8 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				// The scroll states are saved before both scroll controls are turned off.
-				hf = secondaryHelper.c();
-				he = primaryHelper.c();
+				secondaryButtonVisible = secondaryHelper.c();
+				primaryButtonVisible = primaryHelper.c();
 				secondaryHelper.a(false);
 				primaryHelper.a(false);
 			}
@@ -528,18 +528,18 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (cursor == null)
 			{
-				if (hj != null)
+				if (savedCursor != null)
 				{
-					base.Cursor = hj;
-					hj = null;
+					base.Cursor = savedCursor;
+					savedCursor = null;
 				}
 			}
 			else if (cursor != Cursor)
 			{
 				// Only the first overridden cursor is saved, so passing null always restores the
 				// cursor from before any override.
-				if (hj == null)
-					hj = Cursor;
+				if (savedCursor == null)
+					savedCursor = Cursor;
 				base.Cursor = cursor;
 			}
 		}
@@ -565,18 +565,18 @@ namespace Janus.Windows.ButtonBar
 						t();
 						JNSN.a(this, allowDrop);
 						mouseDownPoint = Point.Empty;
-						ha = false;
+						dragPending = false;
 						return;
 					}
-					if (ib != null && allowDragGroups)
+					if (dragGroup != null && allowDragGroups)
 					{
 						bool allowDrop = AllowDrop;
 						JNSN.a(this, true);
-						DoDragDrop(ib, DragDropEffects.All);
+						DoDragDrop(dragGroup, DragDropEffects.All);
 						t();
 						JNSN.a(this, allowDrop);
 						mouseDownPoint = Point.Empty;
-						ha = false;
+						dragPending = false;
 					}
 				}
 				return;
@@ -595,17 +595,17 @@ namespace Janus.Windows.ButtonBar
 							this.a(item.Cursor);
 							// The tooltip is rebuilt only when the hovered item changes, so a
 							// still mouse does not recreate it.
-							if (item.ToolTipText != String.Empty && hh != item.ms)
+							if (item.ToolTipText != String.Empty && toolTipItemIndex != item.ms)
 							{
-								hh = item.ms;
+								toolTipItemIndex = item.ms;
 								this.a(item.ToolTipText);
 							}
-							else if (hh != item.ms && hc != null)
+							else if (toolTipItemIndex != item.ms && toolTip != null)
 							{
-								hc.Dispose();
-								hc = null;
-								hh = -1;
-								hi = -1;
+								toolTip.Dispose();
+								toolTip = null;
+								toolTipItemIndex = -1;
+								toolTipGroupIndex = -1;
 							}
 							this.e(item);
 							return;
@@ -613,43 +613,43 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 				this.a((Cursor)null);
-				if (hc != null)
+				if (toolTip != null)
 				{
-					hc.Dispose();
-					hc = null;
-					hh = -1;
-					hi = -1;
+					toolTip.Dispose();
+					toolTip = null;
+					toolTipItemIndex = -1;
+					toolTipGroupIndex = -1;
 				}
 				this.e((ButtonBarItem)null);
 				return;
 			}
 			ButtonBarGroup group = this.b(e.X, e.Y);
-			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, ib)) && group.Enabled)
+			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, dragGroup)) && group.Enabled)
 			{
 				this.a(group.Cursor);
-				if (group.ToolTipText != String.Empty && hi != group.lk)
+				if (group.ToolTipText != String.Empty && toolTipGroupIndex != group.lk)
 				{
-					hi = group.lk;
+					toolTipGroupIndex = group.lk;
 					this.a(group.ToolTipText);
 				}
-				else if (hi != group.lk && hc != null)
+				else if (toolTipGroupIndex != group.lk && toolTip != null)
 				{
-					hc.Dispose();
-					hc = null;
-					hh = -1;
-					hi = -1;
+					toolTip.Dispose();
+					toolTip = null;
+					toolTipItemIndex = -1;
+					toolTipGroupIndex = -1;
 				}
 				g(group);
 			}
 			else
 			{
 				this.a((Cursor)null);
-				if (hc != null)
+				if (toolTip != null)
 				{
-					hc.Dispose();
-					hc = null;
-					hh = -1;
-					hi = -1;
+					toolTip.Dispose();
+					toolTip = null;
+					toolTipItemIndex = -1;
+					toolTipGroupIndex = -1;
 				}
 				g((ButtonBarGroup)null);
 			}
@@ -782,7 +782,7 @@ namespace Janus.Windows.ButtonBar
 			// The call a() can hand back its receiver. An intermediate style is finished with d()
 			// only when it is not the style being returned.
 			ButtonBarFormatStyle defaultStyle = E();
-			ButtonBarFormatStyle controlStyle = defaultStyle.a(jq);
+			ButtonBarFormatStyle controlStyle = defaultStyle.a(groupsFormatStyle);
 			ButtonBarFormatStyle groupStyle = controlStyle.a(group.FormatStyle);
 			if (!Object.ReferenceEquals(controlStyle, groupStyle))
 				controlStyle.d();
@@ -843,7 +843,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						this.e((ButtonBarItem)null);
 						item.nk = ItemState.SelectedFocus;
-						hl = item;
+						pressedItem = item;
 						this.e(item);
 						dragItem = item;
 						return;
@@ -855,10 +855,10 @@ namespace Janus.Windows.ButtonBar
 					if (group != null && group.Enabled)
 					{
 						group.lr = ItemState.Selected;
-						ia = group;
+						focusedGroup = group;
 						Invalidate(group.Bounds);
 						dragItem = null;
-						ib = group;
+						dragGroup = group;
 					}
 				}
 			}
@@ -927,11 +927,11 @@ namespace Janus.Windows.ButtonBar
 					Update();
 					if (!Object.ReferenceEquals(group, activeGroup))
 					{
-						hx = null;
+						firstVisibleItem = null;
 						this.e((ButtonBarItem)null);
-						// The e(group) path is taken only when gp is off, clientArea has area and no
+						// The e(group) path is taken only when hasContainerGroups is off, clientArea has area and no
 						// unfold effect is set. Otherwise the group is assigned directly.
-						if (!gp && clientArea.Height > 0 && clientArea.Width > 0 && fw == UnfoldEffect.None)
+						if (!hasContainerGroups && clientArea.Height > 0 && clientArea.Width > 0 && unfoldEffect == UnfoldEffect.None)
 							this.e(group);
 						else
 							SelectedGroup = group;
@@ -945,39 +945,39 @@ namespace Janus.Windows.ButtonBar
 				{
 					// A click fires only when the button is released on the same item that was
 					// pressed. Otherwise the pressed item reverts to Normal.
-					if (Object.ReferenceEquals(item, hl))
+					if (Object.ReferenceEquals(item, pressedItem))
 					{
 						ItemEventArgs itemArgs = new ItemEventArgs(item);
-						if (hz != null)
+						if (layoutHelper != null)
 						{
-							// Any pending hz is finished before the selection changes.
-							hz.qz();
-							hz.b();
-							hz = null;
+							// Any pending layoutHelper is finished before the selection changes.
+							layoutHelper.qz();
+							layoutHelper.b();
+							layoutHelper = null;
 						}
 						SelectedItem = item;
-						hl = null;
+						pressedItem = null;
 						OnItemClick(itemArgs);
 						Invalidate();
 					}
-					else if (hl != null)
+					else if (pressedItem != null)
 					{
-						hl.nk = ItemState.Normal;
-						f(hl);
-						hl = null;
+						pressedItem.nk = ItemState.Normal;
+						f(pressedItem);
+						pressedItem = null;
 					}
 				}
-				else if (hl != null)
+				else if (pressedItem != null)
 				{
-					hl.nk = ItemState.Normal;
-					f(hl);
-					hl = null;
+					pressedItem.nk = ItemState.Normal;
+					f(pressedItem);
+					pressedItem = null;
 				}
 			}
-			ib = null;
+			dragGroup = null;
 			dragItem = null;
 			// After release, a selected item that was left in a non-Normal state is redrawn.
-			if (selectedItem != null && selectedItem.nk != ItemState.Normal && !gg)
+			if (selectedItem != null && selectedItem.nk != ItemState.Normal && !keepSelection)
 			{
 				this.e(selectedItem);
 				this.e((ButtonBarItem)null);
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal void v()
 		{
-			ht = false;
+			groupsBackgroundPainted = false;
 			Invalidate();
 		}
 
@@ -1047,9 +1047,9 @@ namespace Janus.Windows.ButtonBar
 		{
 			this.e((ButtonBarItem)null);
 			if (resetItem)
-				hx = null;
-			hu = false;
-			ht = false;
+				firstVisibleItem = null;
+			controlAreaPainted = false;
+			groupsBackgroundPainted = false;
 			Invalidate(ClientRectangle, true);
 		}
 
@@ -1097,32 +1097,32 @@ namespace Janus.Windows.ButtonBar
 
 		private ButtonBarGroup x()
 		{
-			return ia;
+			return focusedGroup;
 		}
 
 		private void g(ButtonBarGroup group)
 		{
-			if (!Object.ReferenceEquals(ia, group))
+			if (!Object.ReferenceEquals(focusedGroup, group))
 			{
-				if (ia != null)
+				if (focusedGroup != null)
 				{
-					ia.lr = ItemState.Normal;
-					Invalidate(ia.Bounds);
+					focusedGroup.lr = ItemState.Normal;
+					Invalidate(focusedGroup.Bounds);
 				}
-				ia = group;
-				if (ia != null)
+				focusedGroup = group;
+				if (focusedGroup != null)
 				{
 					// Hover does not overwrite the Selected state of a pressed group.
-					if (ia.lr != ItemState.Selected)
-						ia.lr = ItemState.Focus;
-					Invalidate(ia.Bounds);
+					if (focusedGroup.lr != ItemState.Selected)
+						focusedGroup.lr = ItemState.Focus;
+					Invalidate(focusedGroup.Bounds);
 				}
 			}
 		}
 
 		private ButtonBarItem y()
 		{
-			return hy;
+			return hoverItem;
 		}
 
 		[Browsable(false)]
@@ -1169,7 +1169,7 @@ namespace Janus.Windows.ButtonBar
 							SelectedGroup = selectedItem.mp.a();
 							Update();
 						}
-						if (gg)
+						if (keepSelection)
 							selectedItem.nk = ItemState.Selected;
 						EnsureVisible(selectedItem);
 					}

@@ -29,7 +29,7 @@ namespace Janus.Windows.ButtonBar
 			// Sizes must be current before the item rectangles are compared below.
 			if (!isGraphicsValid) {
 				Graphics gg = CreateGraphics();
-				ButtonBarFormatStyle f = fmtStyle;
+				ButtonBarFormatStyle f = groupsBackgroundFormatStyle;
 				this.OnInvalidateSize(gg, f);
 				gg.Dispose();
 			}
@@ -52,7 +52,7 @@ namespace Janus.Windows.ButtonBar
 			// read them.
 			if (!isItemsAreaValid) {
 				Graphics gg = CreateGraphics();
-				ButtonBarFormatStyle f = fmtStyle;
+				ButtonBarFormatStyle f = groupsBackgroundFormatStyle;
 				this.OnInvalidateLayoutSize(gg, activeGroup, f);
 				gg.Dispose();
 			}
@@ -61,11 +61,11 @@ namespace Janus.Windows.ButtonBar
 			// area the second loop wins and the item's top (or left) edge is what ends up visible.
 			// Vertically the bottom test uses RectangleOuter but the top test uses RectangleInner.
 			if (orientation == ButtonBarOrientation.Vertical) {
-				while (item.RectangleOuter.Bottom > itemsArea.Bottom) this.ScrollDown();
-				while (item.RectangleInner.Top < itemsArea.Top) this.ScrollUp();
+				while (item.RectangleOuter.Bottom > clientArea.Bottom) this.ScrollDown();
+				while (item.RectangleInner.Top < clientArea.Top) this.ScrollUp();
 			} else {
-				while (item.RectangleInner.Right > itemsArea.Right) this.ScrollDown();
-				while (item.RectangleInner.Left < itemsArea.Left) this.ScrollUp();
+				while (item.RectangleInner.Right > clientArea.Right) this.ScrollDown();
+				while (item.RectangleInner.Left < clientArea.Left) this.ScrollUp();
 			}
 			this.Invalidate();
 		}
@@ -129,7 +129,7 @@ namespace Janus.Windows.ButtonBar
 					if (activeGroup != null && !activeGroup.Visible)
 						this.SetGroupVisibility(activeGroup, false);
 					
-					this.RefreshGroupStates(true);
+					this.a(true);
 				}
 			}
 		}
@@ -160,7 +160,7 @@ namespace Janus.Windows.ButtonBar
 					if (gradientDrawInfo != null) {
 						gradientDrawInfo.UpdateTheme(value);
 					}
-					this.RefreshGroupStates(false);
+					this.a(false);
 				}
 			}
 		}
@@ -200,7 +200,7 @@ namespace Janus.Windows.ButtonBar
 					if (gradientDrawInfo != null) {
 						gradientDrawInfo.UpdateTheme(value);
 					}
-					this.RefreshGroupStates(false);
+					this.a(false);
 				}
 			}
 		}		
@@ -249,7 +249,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (enableThemes != newEnableThemes) {
 				enableThemes = newEnableThemes;
-				this.RefreshGroupStates(false);
+				this.a(false);
 			}
 		}
 
@@ -319,7 +319,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnResize(EventArgs e)
 		{
 			base.OnResize(e);
-			this.RefreshGroupStates(false);
+			this.a(false);
 			// Forces the resized layout to paint immediately instead of waiting for the message
 			// queue.
 			Update();
@@ -358,7 +358,7 @@ namespace Janus.Windows.ButtonBar
 					// changes.
 					this.bndInfo.UpdateTheme(orientation);
 					this.gradientDrawInfo.UpdateTheme(orientation);
-					this.RefreshGroupStates(true);
+					this.a(true);
 				}
 			}
 		}
@@ -373,7 +373,7 @@ namespace Janus.Windows.ButtonBar
 			if (bDisabled)	{
 				// The disabled path draws a single GrayText pass, then disposes and nulls
 				// tempBrushDark. That forces the next enabled call to rebuild both cached brushes.
-				tempBrushDark = JNSN.GetBrush(SystemColors.GrayText, jsVhwnd, aii);
+				tempBrushDark = JNSN.GetBrush(SystemColors.GrayText, alphaTransparency, aii);
 				if (tempBrushDark != null)  {
 					// Now draw the text.
 					g.DrawString(s, f, tempBrushDark, rc, alignStringFormat);				
@@ -385,8 +385,8 @@ namespace Janus.Windows.ButtonBar
 			
 			// Not Disabled.
 			if (drawStringColor != color || tempBrushDark == null) {
-				tempBrushBright = JNSN.GetBrush(ControlPaint.LightLight(color), jsVhwnd, aii);
-				tempBrushDark = JNSN.GetBrush(ControlPaint.Dark(color, 0f), jsVhwnd, this.AlphaMode);
+				tempBrushBright = JNSN.GetBrush(ControlPaint.LightLight(color), alphaTransparency, aii);
+				tempBrushDark = JNSN.GetBrush(ControlPaint.Dark(color, 0f), alphaTransparency, this.AlphaMode);
 				drawStringColor = color;
 			}
 
@@ -416,32 +416,32 @@ namespace Janus.Windows.ButtonBar
 		{
 			get
 			{
-				return smallImageSize;
+				return customSmallImageSize;
 			}
 
 			set
 			{
-				if (smallImageSize != value)
+				if (customSmallImageSize != value)
 				{
-					smallImageSize = value;
-					this.RefreshGroupStates(false);
+					customSmallImageSize = value;
+					this.a(false);
 				}
 			}
 		}
 
 
 		/// <summary>
-		/// Returns whether the smallImageSize property should be persisted at designtime.
+		/// Returns whether the customSmallImageSize property should be persisted at designtime.
 		/// </summary>
 		public bool ShouldSerializeSmallImageSize()
 		{
 			// Size.Empty is the default and is not persisted. ResetSmallImageSize restores it.
-			return !smallImageSize.Equals(Size.Empty);
+			return !customSmallImageSize.Equals(Size.Empty);
 		}
 
 		   
 		/// <summary>
-		/// Resets the smallImageSize property to its default value.
+		/// Resets the customSmallImageSize property to its default value.
 		/// </summary>
 		public void ResetSmallImageSize()
 		{
@@ -467,7 +467,7 @@ namespace Janus.Windows.ButtonBar
 				if (largeImageSize != value)
 				{
 					largeImageSize = value;
-					this.RefreshGroupStates(false);
+					this.a(false);
 				}
 			}
 		}
@@ -498,7 +498,7 @@ namespace Janus.Windows.ButtonBar
 
 		private ButtonBarFormatStyle GetFormatStyle(ButtonBarArea area, object o)
 		{
-			ButtonBarFormatStyle fmtLayoutStyle = fmtStyle;
+			ButtonBarFormatStyle fmtLayoutStyle = groupsBackgroundFormatStyle;
 			ButtonBarGroup group;
 			ButtonBarFormatStyle fmtLayoutMain;
 			ButtonBarFormatStyle fmtLayout;
@@ -564,7 +564,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (area == ButtonBarArea.ButtonBar) {
 				ButtonBarFormatStyle fmtLayoutStyleA = new ButtonBarFormatStyle(DefaultColor);
-				return fmtLayoutStyleA.GetBackColorBrush(itemsArea);
+				return fmtLayoutStyleA.GetBackColorBrush(clientArea);
 			}
 
 			if (area == ButtonBarArea.GroupHeader) {
@@ -581,7 +581,7 @@ namespace Janus.Windows.ButtonBar
 				// wrong object is passed for the area.
 				_ = (ButtonBarGroup)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
-				return fmt.GetBrush(itemsArea);
+				return fmt.GetBrush(clientArea);
 			}
 			return null;
 		}
@@ -610,7 +610,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal Brush GetForeBrush(ButtonBarArea area, object obj)
 		{
-			ButtonBarFormatStyle fmtLayoutStyle = fmtStyle;
+			ButtonBarFormatStyle fmtLayoutStyle = groupsBackgroundFormatStyle;
 			if (area == ButtonBarArea.GroupHeader) {
 				_ = (ButtonBarGroup)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
@@ -625,7 +625,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal Color GetForeColor(ButtonBarArea area, object obj)
 		{
-			ButtonBarFormatStyle fmtLayoutStyle = fmtStyle;
+			ButtonBarFormatStyle fmtLayoutStyle = groupsBackgroundFormatStyle;
 			if (area == ButtonBarArea.GroupHeader) {
 				_ = (ButtonBarGroup)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
@@ -643,7 +643,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			}
 
-			ButtonBarFormatStyle fmtLayoutStyle = fmtStyle;
+			ButtonBarFormatStyle fmtLayoutStyle = groupsBackgroundFormatStyle;
 			ButtonBarGroup grp = null;
 			ButtonBarItem itm = null;
 			if (area == ButtonBarArea.Item) {
@@ -666,23 +666,23 @@ namespace Janus.Windows.ButtonBar
 					// The caller's clip is saved, the clip is narrowed to the items area, and the
 					// saved clip is restored after painting.
 					Region clipRegion = g.Clip;
-					Region rgn = new Region(itemsArea);
+					Region rgn = new Region(clientArea);
 					g.Clip = rgn;
 					// With the group work area shown, the painted rectangle is stretched to the
 					// far edge of workArea along the bar's direction.
 					if (showGroupworkArea) {
-						Rectangle rect = itemsArea;
+						Rectangle rect = clientArea;
 						if (orientation == ButtonBarOrientation.Horizontal) {
-							rect.Width = workArea.Right - itemsArea.Left;
+							rect.Width = workArea.Right - clientArea.Left;
 						} else {
-							rect.Height = workArea.Bottom - itemsArea.Top;
+							rect.Height = workArea.Bottom - clientArea.Top;
 						}
 						rgn.Dispose();
 						rgn = new Region(rect);
 						g.Clip = rgn;
-						this.DrawControlBackground(g, rect, fmtLayoutMainItems.GetBackColorBrush(rect), itemsArea);
+						this.DrawControlBackground(g, rect, fmtLayoutMainItems.GetBackColorBrush(rect), clientArea);
 					} else {
-						this.DrawControlBackground(g, itemsArea, fmtLayoutMainItems.GetBackColorBrush(itemsArea), itemsArea);
+						this.DrawControlBackground(g, clientArea, fmtLayoutMainItems.GetBackColorBrush(clientArea), clientArea);
 					}
 					g.Clip = clipRegion;
 					if (rgn != null) {
@@ -764,7 +764,7 @@ namespace Janus.Windows.ButtonBar
 						borderFlags |= BorderFlags.Left;
 					}
 
-					if (rect.Top == itemsArea.Bottom) {
+					if (rect.Top == clientArea.Bottom) {
 						borderFlags |= BorderFlags.Top;
 					}
 					
@@ -791,7 +791,7 @@ namespace Janus.Windows.ButtonBar
 						borderFlags |= BorderFlags.Bottom;
 					}
 
-					if (rect.Left == itemsArea.Right) {
+					if (rect.Left == clientArea.Right) {
 						borderFlags |= BorderFlags.Left;
 					}
 					
@@ -968,12 +968,12 @@ namespace Janus.Windows.ButtonBar
 		public bool ShadowOnHover 
 		{ 
 			get {
-				return showItemShadowOnHover;
+				return shadowOnHover;
 			}
 			set { 
 				// No repaint is requested; the new value shows the next time items are painted.
-				if (value != showItemShadowOnHover) {
-					showItemShadowOnHover = value;
+				if (value != shadowOnHover) {
+					shadowOnHover = value;
 				}
 			}
 		}
@@ -1010,10 +1010,10 @@ namespace Janus.Windows.ButtonBar
 			if (activeGroup == null)
 				return;
 			
-			ButtonBarFormatStyle fmtStyle = this.fmtStyle;
+			ButtonBarFormatStyle groupsBackgroundFormatStyle = this.groupsBackgroundFormatStyle;
 			// Background style chain: control style, GroupsBackgroundFormatStyle, then the
 			// selected group's BackgroundFormatStyle.
-			ButtonBarFormatStyle fmtGroup = fmtStyle.Merge(GroupsBackgroundFormatStyle);
+			ButtonBarFormatStyle fmtGroup = groupsBackgroundFormatStyle.Merge(GroupsBackgroundFormatStyle);
 			ButtonBarFormatStyle fmtSelectedGroup = fmtGroup.Merge(SelectedGroup.BackgroundFormatStyle);
 
 			this.DrawControlBackground(g, rect, fmtSelectedGroup.GetBackColorBrush(rect), workArea);

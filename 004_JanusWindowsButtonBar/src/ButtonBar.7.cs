@@ -28,7 +28,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// Events[key] is null when nobody subscribed. The handler is read into a local and
 			// checked before it is invoked.
-			GroupEventHandler eh = (GroupEventHandler)Events[jb];
+			GroupEventHandler eh = (GroupEventHandler)Events[ClickSwitchGroupEvent];
 			if (eh != null)
 				eh(this, e);
 		}
@@ -44,11 +44,11 @@ namespace Janus.Windows.ButtonBar
 			{
 				// Each event stores its handlers in the control's EventHandlerList under its own
 				// key, so an event with no subscribers keeps no delegate field.
-				Events.AddHandler(jc, value);
+				Events.AddHandler(GroupRenamedEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(jc, value);
+				Events.RemoveHandler(GroupRenamedEvent, value);
 			}
 		}
 
@@ -61,7 +61,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		protected virtual void OnGroupRenamed(GroupEventArgs e)
 		{
-			GroupEventHandler eh = (GroupEventHandler)Events[jc];
+			GroupEventHandler eh = (GroupEventHandler)Events[GroupRenamedEvent];
 			if (eh != null)
 				eh(this, e);
 		}
@@ -76,11 +76,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			add
 			{
-				Events.AddHandler(jd, value);
+				Events.AddHandler(ItemRenamedEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(jd, value);
+				Events.RemoveHandler(ItemRenamedEvent, value);
 			}
 		}
 
@@ -93,7 +93,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		protected virtual void OnItemRenamed(ItemEventArgs e)
 		{
-			ItemEventHandler eh = (ItemEventHandler)Events[jd];
+			ItemEventHandler eh = (ItemEventHandler)Events[ItemRenamedEvent];
 			if (eh != null)
 				eh(this, e);
 		}
@@ -107,11 +107,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			add
 			{
-				Events.AddHandler(je, value);
+				Events.AddHandler(DrawButtonBarAreaEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(je, value);
+				Events.RemoveHandler(DrawButtonBarAreaEvent, value);
 			}
 		}
 
@@ -122,7 +122,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		protected virtual void OnDrawButtonBarArea(DrawButtonBarAreaEventArgs e)
 		{
-			DrawButtonBarAreaEventHandler eh = (DrawButtonBarAreaEventHandler)Events[je];
+			DrawButtonBarAreaEventHandler eh = (DrawButtonBarAreaEventHandler)Events[DrawButtonBarAreaEvent];
 			if (eh != null)
 				eh(this, e);
 		}
@@ -136,11 +136,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			add
 			{
-				Events.AddHandler(jf, value);
+				Events.AddHandler(LayoutLoadEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(jf, value);
+				Events.RemoveHandler(LayoutLoadEvent, value);
 			}
 		}
 
@@ -153,7 +153,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		protected virtual void OnLayoutLoad(EventArgs e)
 		{
-			EventHandler eh = (EventHandler)Events[jf];
+			EventHandler eh = (EventHandler)Events[LayoutLoadEvent];
 			if (eh != null)
 				eh(this, e);
 
@@ -168,11 +168,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			add
 			{
-				Events.AddHandler(jg, value);
+				Events.AddHandler(CurrentLayoutChangedEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(jg, value);
+				Events.RemoveHandler(CurrentLayoutChangedEvent, value);
 			}
 		}
 
@@ -185,7 +185,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		protected virtual void OnCurrentLayoutChanged(EventArgs e)
 		{
-			EventHandler eh = (EventHandler)Events[jg];
+			EventHandler eh = (EventHandler)Events[CurrentLayoutChangedEvent];
 			if (eh != null)
 				eh(this, e);
 
@@ -200,11 +200,11 @@ namespace Janus.Windows.ButtonBar
 		{
 			add
 			{
-				Events.AddHandler(jh, value);
+				Events.AddHandler(CurrentLayoutChangingEvent, value);
 			}
 			remove
 			{
-				Events.RemoveHandler(jh, value);
+				Events.RemoveHandler(CurrentLayoutChangingEvent, value);
 			}
 		}
 
@@ -217,7 +217,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// Handlers may set e.Cancel. The caller has to read it after this returns and skip the
 			// layout change when it is set.
-			CancelEventHandler eh = (CancelEventHandler)Events[jh];
+			CancelEventHandler eh = (CancelEventHandler)Events[CurrentLayoutChangingEvent];
 			if (eh != null)
 				eh(this, e);
 		}
@@ -237,7 +237,7 @@ namespace Janus.Windows.ButtonBar
 			// painting runs only while handled is false.
 			bool onlyHandleOwnerDrawnArea = a(OwnerDrawnArea.GroupHeader);
 
-			ButtonBarFormatStyle r4 = style.a(jq);
+			ButtonBarFormatStyle r4 = style.a(groupsFormatStyle);
 
 			foreach (ButtonBarGroup group in groups)
 			{
@@ -301,10 +301,10 @@ namespace Janus.Windows.ButtonBar
 			onlyHandleOwnerDrawnItems = a(OwnerDrawnArea.Items);
 
 			//Styles
-			ButtonBarFormatStyle groupStyle = style.a(jr);
+			ButtonBarFormatStyle groupStyle = style.a(groupsBackgroundFormatStyle);
 			groupStyle = groupStyle.a(SelectedGroup.BackgroundFormatStyle);
 
-			ButtonBarFormatStyle itemGroupFormatStyle = new ButtonBarFormatStyle(js);
+			ButtonBarFormatStyle itemGroupFormatStyle = new ButtonBarFormatStyle(itemsFormatStyle);
 			if (itemGroupFormatStyle.ForeColor.IsEmpty)
 				itemGroupFormatStyle.ForeColor = style.ForeColor;
 
@@ -312,19 +312,19 @@ namespace Janus.Windows.ButtonBar
 
 			//Draw background space for items.
 			//If the control is Fixed don't take into account the navigation toolbars
-			if (ji)
+			if (activeGroupIsLast)
 			{
 				Rectangle rec = clientArea;
 				if (orientation == ButtonBarOrientation.Horizontal)
 				{
-					// With the ji setting, the background reaches gm's far edge instead of
-					// stopping at clientArea. For example, clientArea.Left 10 and gm.Right 200 give a rec width of
+					// With the activeGroupIsLast setting, the background reaches workArea's far edge instead of
+					// stopping at clientArea. For example, clientArea.Left 10 and workArea.Right 200 give a rec width of
 					// 190.
-					rec.Width = gm.Right - clientArea.Left;
+					rec.Width = workArea.Right - clientArea.Left;
 				}
 				else
 				{
-					rec.Height = gm.Bottom - clientArea.Top;
+					rec.Height = workArea.Bottom - clientArea.Top;
 				}
 				myReg.Dispose();
 				myReg = new Region(rec);
@@ -561,8 +561,8 @@ namespace Janus.Windows.ButtonBar
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Up Button
-					if (hx == null || firstItem == null || (hx.ms == firstItem.ms &&
-						hx.c().Top >= clientArea.Top))
+					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.ms == firstItem.ms &&
+						firstVisibleItem.c().Top >= clientArea.Top))
 					{
 						primaryHelper.a(false);
 					}
@@ -578,7 +578,7 @@ namespace Janus.Windows.ButtonBar
 						if (activeGroup.View == ButtonBarView.LargeIcons)
 						{
 							//for Large icons
-							if (hx == null)
+							if (firstVisibleItem == null)
 							{
 								secondaryHelper.a(false);
 								// The return leaves primaryHelper as already set above. Only secondaryHelper is forced
@@ -587,9 +587,9 @@ namespace Janus.Windows.ButtonBar
 							}
 
 							// In LargeIcons the text rectangle lies below the image, so the last
-							// item's text bottom decides. The button is also hidden when hx is
+							// item's text bottom decides. The button is also hidden when firstVisibleItem is
 							// already the last item.
-							if (lastItem.b().Bottom <= clientArea.Bottom || hx.ms == lastItem.ms)
+							if (lastItem.b().Bottom <= clientArea.Bottom || firstVisibleItem.ms == lastItem.ms)
 								secondaryHelper.a(false);
 							else
 								secondaryHelper.a(true);
@@ -620,7 +620,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Left Button
-					if (hx == null || firstItem == null || (hx.ms == firstItem.ms && hx.c().Left >= clientArea.Left))
+					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.ms == firstItem.ms && firstVisibleItem.c().Left >= clientArea.Left))
 					{
 						primaryHelper.a(false);
 					}
@@ -638,15 +638,15 @@ namespace Janus.Windows.ButtonBar
 						{
 							// There is a 10 px slack. If the last image ends at 95 and clientArea.Right is
 							// 100, then 105 > 100, so the right button can still show.
-							if (lastItem.c().Right + 10 <= clientArea.Right || this.hx == lastItem)
+							if (lastItem.c().Right + 10 <= clientArea.Right || this.firstVisibleItem == lastItem)
 							{
 								secondaryHelper.a(false);
 							}
-							else if (this.hx == null)
+							else if (this.firstVisibleItem == null)
 							{
 								secondaryHelper.a(false);
 							}
-							else if (lastItem.c().Left != this.hx.c().Left)
+							else if (lastItem.c().Left != this.firstVisibleItem.c().Left)
 							{
 								secondaryHelper.a(true);
 							}
@@ -797,9 +797,9 @@ namespace Janus.Windows.ButtonBar
 			}
 			#endregion
 
-			// gm holds the client area, then the area inside the border while content paints, then
+			// workArea holds the client area, then the area inside the border while content paints, then
 			// the client area again before the final border pass.
-			gm = rec;
+			workArea = rec;
 
 			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
 			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
@@ -830,21 +830,21 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 
-			gm = rec;
+			workArea = rec;
 
 			if (b)
 			{
 				// Each of these calls runs only while its flag is false. The flag is set right
 				// after, so later paints skip the call until something clears the flag.
-				if (!hu)
+				if (!controlAreaPainted)
 				{
 					d(grfx, ControlAreaStyle);
-					hu = true;
+					controlAreaPainted = true;
 				}
-				if (!ht)
+				if (!groupsBackgroundPainted)
 				{
 					d(grfx, activeGroup, ControlAreaStyle);
-					ht = true;
+					groupsBackgroundPainted = true;
 				}
 				// The items area is painted only for a selected group that is not a Container.
 				// Headers are painted afterwards so they sit over the item background.
@@ -856,7 +856,7 @@ namespace Janus.Windows.ButtonBar
 			// Borders are painted after the content, so they end up over any header or item
 			// reaching the control edge.
 			rec = base.ClientRectangle;
-			gm = rec;
+			workArea = rec;
 
 			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
@@ -880,7 +880,7 @@ namespace Janus.Windows.ButtonBar
 				rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
 			}
 
-			gm = rec;
+			workArea = rec;
 			ControlAreaStyle.d();
 		}
 		#endregion
@@ -1014,18 +1014,18 @@ namespace Janus.Windows.ButtonBar
 						SelectedItemFormatStyle.a(ButtonBarStyle.Office2003);
 						HoverItemFormatStyle.a(ButtonBarStyle.Office2003);
 						GroupsFormatStyle.a(ButtonBarStyle.Office2003);
-						jv.a(ButtonBarStyle.Office2003);
+						hoverGroupFormatStyle.a(ButtonBarStyle.Office2003);
 					}
 					else
 					{
-						// ft itself is rewritten, so after leaving Office2003 the Office2000 style
-						// stays in ft for later non-Office2003 settings.
-						if (ft == ButtonBarStyle.Office2003)
-							ft = ButtonBarStyle.Office2000;
-						SelectedItemFormatStyle.a(ft);
-						HoverItemFormatStyle.a(ft);
-						GroupsFormatStyle.a(ft);
-						jv.a(ft);
+						// style itself is rewritten, so after leaving Office2003 the Office2000 style
+						// stays in style for later non-Office2003 settings.
+						if (style == ButtonBarStyle.Office2003)
+							style = ButtonBarStyle.Office2000;
+						SelectedItemFormatStyle.a(style);
+						HoverItemFormatStyle.a(style);
+						GroupsFormatStyle.a(style);
+						hoverGroupFormatStyle.a(style);
 					}
 
 					a(false);
@@ -1073,7 +1073,7 @@ namespace Janus.Windows.ButtonBar
 		private void a(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemStyleToUse, bool drawItemName)
 		{
 			// In the SelectedFocus branch below, both variants are derived from itemStyleToUse.
-			// Only the ju variant is kept. The jt variant is passed to d() when it is a separate
+			// Only the hoverItemFormatStyle variant is kept. The selectedItemFormatStyle variant is passed to d() when it is a separate
 			// object.
 			bool itemSelected = false;
 			bool itemFocused = false;
@@ -1106,13 +1106,13 @@ namespace Janus.Windows.ButtonBar
 
 			if (item.nk == ItemState.Selected && itemEnabled)
 			{
-				aux2 = itemStyleToUse.a(jt);
+				aux2 = itemStyleToUse.a(selectedItemFormatStyle);
 				hasUser32 = true;
 				itemSelected = true;
 			}
 			else if (item.nk == ItemState.Focus && itemEnabled)
 			{
-				aux2 = itemStyleToUse.a(ju);
+				aux2 = itemStyleToUse.a(hoverItemFormatStyle);
 				itemFocused = true;
 			}
 			else if (item.nk == ItemState.SelectedFocus)
@@ -1121,8 +1121,8 @@ namespace Janus.Windows.ButtonBar
 				{
 					// A disabled item in SelectedFocus sets no flags and keeps itemStyleToUse, so
 					// it paints like an unselected item.
-					ButtonBarFormatStyle aux3 = itemStyleToUse.a(jt);
-					aux2 = itemStyleToUse.a(ju);
+					ButtonBarFormatStyle aux3 = itemStyleToUse.a(selectedItemFormatStyle);
+					aux2 = itemStyleToUse.a(hoverItemFormatStyle);
 					if (aux2 != aux3)
 						aux3.d();
 					itemFocused = true;
@@ -1174,7 +1174,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				else
 				{
-					TooltipThemePainter.DrawBackground(grfx, imageRectangle, itemFocused, itemSelected, itemEnabled, jo);
+					TooltipThemePainter.DrawBackground(grfx, imageRectangle, itemFocused, itemSelected, itemEnabled, imageOffset);
 				}
 			}
 
@@ -1188,9 +1188,9 @@ namespace Janus.Windows.ButtonBar
 
 			Image image = c(item);
 			int alpha;
-			// Only a focused, enabled item with iv set takes the overload without alpha. Every
+			// Only a focused, enabled item with focusedImageWithoutAlpha set takes the overload without alpha. Every
 			// other item passes the alpha from b(item) and its enabled state.
-			if (itemFocused && itemEnabled && iv)
+			if (itemFocused && itemEnabled && focusedImageWithoutAlpha)
 			{
 				JNSN.a(grfx, item.Icon, image, imageToDraw);
 			}
@@ -1318,7 +1318,7 @@ namespace Janus.Windows.ButtonBar
 			// The hover and selected styles are reapplied from their lf values so they pick up the
 			// new system colours. Invalidate(true) repaints child controls too.
 			base.OnSystemColorsChanged(e);
-			HoverGroupFormatStyle.a(jv.lf);
+			HoverGroupFormatStyle.a(hoverGroupFormatStyle.lf);
 			HoverItemFormatStyle.a(HoverItemFormatStyle.lf);
 			SelectedItemFormatStyle.a(SelectedItemFormatStyle.lf);
 			base.Invalidate(true);

@@ -183,6 +183,53 @@ namespace Janus.Windows.ButtonBar
 		private AlphaMode backgroundAlphaMode = Janus.Windows.ButtonBar.AlphaMode.Empty;
 		private AlphaMode fontAlphaMode = Janus.Windows.ButtonBar.AlphaMode.Empty;
 
+		// Layout and drag state the other ButtonBar files share.
+		private ButtonBarItem firstVisibleItem;
+		internal Rectangle workArea;
+		private int dropLinePosition = -1;
+		private int dropLineStart;
+		private int dropLineEnd;
+		private bool dropAfterItem;
+		private int toolTipItemIndex = -1;
+		private int toolTipGroupIndex = -1;
+		private bool autoScrolling;
+		private bool autoScrollingUp;
+		private bool autoScrollingDown;
+		private bool groupSwitchPending;
+		private ButtonBarGroup dragTargetGroup;
+		private bool dragPending;
+		private bool dragNoMove;
+		private bool hasContainerGroups;
+		private bool activeGroupIsLast;
+		private bool focusedImageWithoutAlpha;
+		private bool primaryButtonVisible;
+		private bool secondaryButtonVisible;
+		private Cursor savedCursor;
+		private bool controlAreaPainted;
+		private bool groupsBackgroundPainted;
+		private Point imageOffset = Point.Empty;
+		private Color headerBackColor = SystemColors.ControlDark;
+		private bool selectIndexOnMouseMove;
+
+		// The keys under which the events keep their handlers in Events.
+		private static readonly object SelectingGroupEvent = new object();
+		private static readonly object GroupSelectedEvent = new object();
+		private static readonly object SelectingSwitchEvent = new object();
+		private static readonly object SelectedSwitchEvent = new object();
+		private static readonly object ClickSwitchEvent = new object();
+		private static readonly object ClickSwitchGroupEvent = new object();
+		private static readonly object GroupRenamedEvent = new object();
+		private static readonly object ItemRenamedEvent = new object();
+		private static readonly object DrawButtonBarAreaEvent = new object();
+		private static readonly object LayoutLoadEvent = new object();
+		private static readonly object CurrentLayoutChangedEvent = new object();
+		private static readonly object CurrentLayoutChangingEvent = new object();
+
+		/// <summary>
+		/// The key ValidateLicense locks and unlocks the licence context with.
+		/// </summary>
+		private static readonly object licenseLock = new object();
+
 		#endregion
 
 		#region Private constructor methods
@@ -233,7 +280,7 @@ namespace Janus.Windows.ButtonBar
         {
             // Update paints any invalidated area at once, so the restored layout shows before the
             // call returns.
-            this.b(info);
+            this.LoadLayout(info);
             base.Update();
         }
 
@@ -532,7 +579,7 @@ namespace Janus.Windows.ButtonBar
                     {
                         LicenseManager.CurrentContext = new JNSL();
 
-                        LicenseManager.LockContext(fx);
+                        LicenseManager.LockContext(licenseLock);
                         this.license = (ButtonBarLicenseProvider.aa) LicenseManager.Validate(typeof(ButtonBar), this);
                     }
                     finally
@@ -540,7 +587,7 @@ namespace Janus.Windows.ButtonBar
                         // Unlock and restore run in finally, so a failing Validate, which throws
                         // LicenseException, still leaves the previous context in place and
                         // unlocked.
-                        LicenseManager.UnlockContext(fx);
+                        LicenseManager.UnlockContext(licenseLock);
 
                         // Restoring comes after unlocking because setting CurrentLayout on a
                         // locked LicenseManager throws.
@@ -638,7 +685,7 @@ namespace Janus.Windows.ButtonBar
             // OnLayoutLoad.
             if ((layout == null) || (layout.LayoutString == global::b.a("")))
             {
-                this.b(new JanusLayoutReader());
+                this.LoadLayout(new JanusLayoutReader());
             }
             else
             {
@@ -697,7 +744,7 @@ namespace Janus.Windows.ButtonBar
 			// The returned layout is not added to Layouts and does not become CurrentLayout.
 			ButtonBarLayout layout = new ButtonBarLayout();
             JanusLayoutWriter info = new JanusLayoutWriter();
-			this.b(info);
+			this.SerializeLayout(info);
             JanusLayoutWriter.StoreInLayout(global::b.a("ᒫᓞᓝᓝᓘᓗᒫᓊᓛ"), info, layout);
 			return layout;
 		}

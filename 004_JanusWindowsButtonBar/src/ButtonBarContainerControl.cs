@@ -99,7 +99,7 @@ namespace Janus.Windows.ButtonBar
             if (this.currentGroup != null && this.currentGroup.Container)
             {
                 this.currentGroup.Container = false;
-                this.bar.RecalcBoundingRects(true);
+                this.bar.a(true);
             }
             // If focus is inside this panel, the bar's focus flags are cleared so none point into
             // a disposed control.

@@ -739,7 +739,7 @@ namespace Janus.Windows.ButtonBar
             if (formatStyle.ShouldSerialize())
             {
                 formatStyle.Reset();
-                ButtonBar.UpdateStylesAndDimensions();
+                ButtonBar.a(false);
             }
         }
 		#endregion
