@@ -347,12 +347,12 @@ namespace Janus.Windows.TimeLine
             {
                 if (FilterConditionApplied.b(item))
                 {
-                    this.items.c(item);
+                    this.items.InnerAdd(item);
                 }
             }
             else
             {
-                this.items.c(item);
+                this.items.InnerAdd(item);
             }
         }
 
@@ -1159,21 +1159,21 @@ namespace Janus.Windows.TimeLine
             }
             if (FilterConditionApplied != null)
             {
-                TimeLineItem timeLineItem = layoutItems.ark(index);
+                TimeLineItem timeLineItem = layoutItems.GetItemWithOwnerIndex(index);
                 if (timeLineItem != null)
                 {
                     if (!FilterConditionApplied.b(timeLineItem))
                     {
                         if (this.items.Contains(timeLineItem))
                         {
-                            this.items.d(timeLineItem);
+                            this.items.InnerRemove(timeLineItem);
                             Q();
                             K();
                         }
                     }
                     else if (!this.items.Contains(timeLineItem))
                     {
-                        this.items.c(timeLineItem);
+                        this.items.InnerAdd(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
@@ -1215,8 +1215,8 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                this.items.a();
-                layoutItems.a();
+                this.items.Clear();
+                layoutItems.Clear();
                 x();
             }
         }
@@ -1260,7 +1260,7 @@ namespace Janus.Windows.TimeLine
                     // NewIndex.
                     if (e.ListChangedType == ListChangedType.ItemMoved && e.OldIndex >= 0)
                     {
-                        layoutItems.a(e.OldIndex, e.NewIndex);
+                        layoutItems.InnerMove(e.OldIndex, e.NewIndex);
                         groupBuilder.RefreshIndex();
                         K();
                         break;
@@ -1274,7 +1274,7 @@ namespace Janus.Windows.TimeLine
                             break;
                         }
                         TimeLineItem timeLineItem = new TimeLineItem();
-                        layoutItems.a(timeLineItem, e.NewIndex);
+                        layoutItems.DoSetDirtyProperty(timeLineItem, e.NewIndex);
                         // ItemRead is raised before the filter test. Handlers therefore see every
                         // item that is read, including those the filter then keeps out of this.items and
                         // out of the rows.
@@ -1283,7 +1283,7 @@ namespace Janus.Windows.TimeLine
                         {
                             break;
                         }
-                        this.items.c(timeLineItem);
+                        this.items.InnerAdd(timeLineItem);
                         AddItemRow(timeLineItem);
                         K();
                     }
@@ -1315,8 +1315,8 @@ namespace Janus.Windows.TimeLine
                                     groupBuilder.RefreshIndex();
                                 }
                             }
-                            this.items.d(deletedItem);
-                            layoutItems.a(e.NewIndex);
+                            this.items.InnerRemove(deletedItem);
+                            layoutItems.InnerRemove(e.NewIndex);
                             // An index of -1 leaves the removed item with no list position. ajl is
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
                             // into the list.
@@ -1332,8 +1332,8 @@ namespace Janus.Windows.TimeLine
                     break;
                 // A reset clears both item collections and rebuilds them from the list.
                 case ListChangedType.Reset:
-                    layoutItems.a();
-                    this.items.a();
+                    layoutItems.Clear();
+                    this.items.Clear();
                     x();
                     Q();
                     break;

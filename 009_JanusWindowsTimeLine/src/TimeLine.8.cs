@@ -217,9 +217,9 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.b(timeLineItem))
 						{
-							this.items.d(timeLineItem);
+							this.items.InnerRemove(timeLineItem);
 						}
-						this.layoutItems.c(timeLineItem);
+						this.layoutItems.InnerAdd(timeLineItem);
 					}
 					this.f(timeLineItem);
 					break;
@@ -232,7 +232,7 @@ namespace Janus.Windows.TimeLine
 					this.e(timeLineItem);
 					if (obj == this.items)
 					{
-						this.layoutItems.d(timeLineItem);
+						this.layoutItems.InnerRemove(timeLineItem);
 					}
 					this.InvalidateItems();
 					timeLineItem.rowIndex = -1;

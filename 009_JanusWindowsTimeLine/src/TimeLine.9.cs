@@ -304,7 +304,7 @@ namespace Janus.Windows.TimeLine
         /// <include file="doc.xml" path="doc/GetItemsFromRange/method/*" />
 		public TimeLineItem[] GetItemsFromRange(DateRange range)
 		{
-			ArrayList list = Items.GetItemsFromRange(range);
+			ArrayList list = Items.GetItems(range);
 			TimeLineItem[] TLItem = new TimeLineItem[list.Count];
 			int i = 0;
 			foreach (TimeLineItem timeLineItem in list)
