@@ -911,7 +911,7 @@ namespace Janus.Windows.Schedule
 								
 								app.Move(newStartDateTime, newEndDateTime);
 
-								if (app.RecurrenceStatus != RecurrenceState.Exception)
+								if (app.RecurrenceState != RecurrenceState.Exception)
 								{
 									if (isIn)
 									{
@@ -930,7 +930,7 @@ namespace Janus.Windows.Schedule
 								DateTime newEndDateTime = newStartDateTime.Add(app.Duration);
 								app.Move(newStartDateTime, newEndDateTime);
 
-								if(app.RecurrenceStatus != RecurrenceState.Exception)
+								if(app.RecurrenceState != RecurrenceState.Exception)
 									schedule.Appointments.Add(app);
 							}
 							schedule.setEndDragAppointments = false;
@@ -2401,7 +2401,7 @@ namespace Janus.Windows.Schedule
 
 			foreach(ScheduleAppointment app in arrApps)
 			{
-				if (this.CheckBoldedDateByOwner(app.OwnerValue) &&
+				if (this.CheckBoldedDateByOwner(app.Owner) &&
 					app.EndTime > dtCurrent 
 					)
 				{
@@ -3957,7 +3957,7 @@ namespace Janus.Windows.Schedule
 						day = DayBy(dt);
 						if (day != null)
 						{
-							day.SetSelected(false);
+							day.Selected = false;
 							region.Union(day.Bounds);
 							day = null;
 						}
@@ -3977,7 +3977,7 @@ namespace Janus.Windows.Schedule
 						day = DayBy(dt);
 						if (day != null)
 						{
-							day.SetSelected(true);
+							day.Selected = true;
 							region.Union(day.Bounds);
 							day = null;
 						}
@@ -4001,7 +4001,7 @@ namespace Janus.Windows.Schedule
 				CalendarDay day = DayBy(dt);
 				if (day != null)
 				{
-					day.SetSelected(false);
+					day.Selected = false;
 					region.Union(day.Bounds);
 				}
 				this.datesSelected.Remove(dt);
@@ -4075,7 +4075,7 @@ namespace Janus.Windows.Schedule
 					day = DayBy(dt);
 					if (day != null)
 					{
-						day.SetSelected(true);
+						day.Selected = true;
 						region.Union(day.Bounds);
 						day = null;
 					}
@@ -4160,7 +4160,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.schedule != null && this.boldDatesMode != Janus.Windows.Schedule.BoldDatesMode.None && this.boldedDates != null)
 			{
-				if (!this.CheckBoldedDateByOwner(e.Appointment.OwnerValue))
+				if (!this.CheckBoldedDateByOwner(e.Appointment.Owner))
 					return;
 				if (e.Appointment.IsRecurring)
 					return;

@@ -68,8 +68,8 @@ namespace Janus.Windows.Schedule
 					{
 						if(sab.MasterAppointment != null)
 						{
-							System.DateTime a = sah.MasterAppointment.OriginalDate;
-							System.DateTime b = sab.MasterAppointment.OriginalDate;
+							System.DateTime a = sah.MasterAppointment.StartTime;
+							System.DateTime b = sab.MasterAppointment.StartTime;
 							result = a.CompareTo(b);
 						}
 						else

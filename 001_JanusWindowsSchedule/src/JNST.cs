@@ -51,16 +51,16 @@ namespace Janus.Windows.Schedule
                 }
                 if (result == 0)
                 {
-					if (appointment1.ExceptionDetail != null)
+					if (appointment1.Exception != null)
 					{
-						if (appointment2.ExceptionDetail != null)
+						if (appointment2.Exception != null)
 						{
-							result = appointment1.ExceptionDetail.OriginalDate.CompareTo(appointment2.ExceptionDetail.OriginalDate);							
+							result = appointment1.Exception.OriginalDate.CompareTo(appointment2.Exception.OriginalDate);							
 						}
 						else
 							return -1;
 					}
-					else if (appointment2.ExceptionDetail != null)
+					else if (appointment2.Exception != null)
 						return 1;
                 }
             }

@@ -585,7 +585,7 @@ namespace Janus.Windows.Schedule
 			if(this.dragStarted || !this.abi)
                 return true;
 
-			if(!appointment.isRecurrent)
+			if(!appointment.IsRecurring)
 			{
 				AppointmentCancelEventArgs acArgs = new AppointmentCancelEventArgs(appointment);
 				OnRemovingAppointment(acArgs);
@@ -1027,7 +1027,7 @@ namespace Janus.Windows.Schedule
             if (obj is IEditableObject)
                 ((IEditableObject)obj).BeginEdit();
 
-            this.SetValue(obj, GetStartMember(), sa.modifyStart);
+            this.SetValue(obj, GetStartMember(), sa.startTime);
             this.SetValue(obj, GetEndMember(), sa.EndTime);
             this.SetValue(obj, GetTextMember(), sa.Text);
             this.SetValue(obj, GetOwnerMember(), sa.Owner);
@@ -1053,11 +1053,11 @@ namespace Janus.Windows.Schedule
             if (this.FilterConditionApplied != null)
             {
                 if (sa.Schedule == null)
-                    sa.forceSchedule = this;
+                    sa.schedule = this;
                 if (FilterConditionApplied.Execute(sa))
                 {
                     appointments.AddInternal(sa);
-                    sa.forceSchedule = null;
+                    sa.schedule = null;
                     return;
                 }
             }
@@ -1159,7 +1159,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         void WhenCopyingAppointment(ScheduleAppointment app, ScheduleAppointment toCopy)
         {
-			toCopy.InitializeFields(this.Fields);
+			toCopy.SetValuesSize(this.Fields);
             foreach (ScheduleField field in this.Fields)
             {
                 if (!this.DefaultField(field))

@@ -1418,12 +1418,12 @@ namespace Janus.Windows.Schedule
 							this.IgnoreCollectionChange = true;
 							app.IsBeingDeletedFromRecurrencePattern = false;
 							app.schedule = null;
-							app.ScheduleAppointmentRoot = null;
+							app.schedule = null;
 						}
 					
 						// The exceptions of a recurring master are registered as master
 						// appointments too.
-						if (app.ParentRelation == RecurrenceState.Master
+						if (app.RecurrenceState == RecurrenceState.Master
 							&& app.RecurrencePattern != null 
 							&& app.RecurrencePattern.Exceptions.Count > 0)
 						{

@@ -86,7 +86,7 @@ namespace Janus.Windows.Schedule
 						orderedList.Add(s);
 
 					foreach (ScheduleAppointment saux in orderedList)
-						saux.SetSelected(true);
+						saux.Selected = true;
 				}
 
 
@@ -181,7 +181,7 @@ namespace Janus.Windows.Schedule
 						foreach (ScheduleAppointment sa in draggedAppointments)
 						{
 							appointmentList.Remove(sa);
-							sa.sourceAppointment.SetTimeSpan(sa.StartTime, sa.EndTime, sa.Owner);
+							sa.sourceAppointment.InitializerDate(sa.StartTime, sa.EndTime, sa.Owner);
 							
 							if (sa == currentAppointment)
 								currentAppointment = sa.sourceAppointment;
@@ -205,7 +205,7 @@ namespace Janus.Windows.Schedule
 							ScheduleAppointment sa = (ScheduleAppointment)draggedAppointments[i];
 							sa.InitializerDate(sa.sourceAppointment.StartTime, sa.sourceAppointment.EndTime, sa.sourceAppointment.Owner);
 							
-							sa.sourceAppointment.SetSelected(false);
+							sa.sourceAppointment.Selected = false;
 							
 							if (sa.sourceAppointment == currentAppointment)
 								currentAppointment = sa;
@@ -517,7 +517,7 @@ namespace Janus.Windows.Schedule
 
 			if(sa.Reminder.IsActive())
 			{
-				DateTime reminderTime = sa.GetReminderTime();
+				DateTime reminderTime = sa.GetReminderDateTime();
 
 				// Only a reminder earlier than the one already armed replaces it; later ones wait
 				// for the rescan after the current one fires.
@@ -584,7 +584,7 @@ namespace Janus.Windows.Schedule
 						continue;
 				}
 
-				td = sa2.GetReminderTime();
+				td = sa2.GetReminderDateTime();
 				if(td < next)
 				{
 					next = td;

@@ -855,8 +855,8 @@ namespace Janus.Windows.Schedule
 		#region -> DrawViewableAppointments method
 		void DrawViewableAppointments(ScheduleAppointment[] sa, ScheduleAppointment appointment, DateTime startDate, DayColumn ownerRect)
 		{
-			int minutes = (int)appointment.GetStartTimeMinutes(startDate).TotalMinutes;
-			int duration = (int)appointment.GetEndTimeMinutes(startDate).TotalMinutes;
+			int minutes = (int)appointment.GetStartTimeOfDay(startDate).TotalMinutes;
+			int duration = (int)appointment.GetDurationOnDay(startDate).TotalMinutes;
 
 			int position;
 			int renderDuration;
@@ -886,11 +886,11 @@ namespace Janus.Windows.Schedule
 				for (int i = position; i < position + renderDuration; i++)
 					sa.SetValue(appointment, i);
 
-				appointment.Column = slotColumns.IndexOf(sa);
+				appointment.layoutColumn = slotColumns.IndexOf(sa);
 				// Y is the first slot times the row height aar, below the helper control when
 				// there is one, and shifted up by the rows scrolled past.
-				appointment.Y = (position * rowHeight) + yStartVal - (aci.GetTopRow() * rowHeight);
-				appointment.H = renderDuration * rowHeight;
+				appointment.layoutRow = (position * rowHeight) + yStartVal - (aci.GetTopRow() * rowHeight);
+				appointment.layoutRowCount = renderDuration * rowHeight;
 
 				AddViewableAppointment(appointment, startDate, position, renderDuration, ownerRect);
 				return;
@@ -1021,10 +1021,10 @@ namespace Janus.Windows.Schedule
 						int minutesPerOwner = 0;
 						int columnCount = 0;
 
-						int startCol = s.Column;
+						int startCol = s.layoutColumn;
 						// Widens the appointment across the columns to its right for as long as
 						// they are free over its slots.
-						for (int i = s.Column + 1; i < slotColumns.Count; i++)
+						for (int i = s.layoutColumn + 1; i < slotColumns.Count; i++)
 						{
 							if (CanOccupie((ScheduleAppointment[])slotColumns[i], s, owner.Date) == false)
 								break;
@@ -1049,13 +1049,13 @@ namespace Janus.Windows.Schedule
 
 							pixelsPerOwner = 10;
 						}
-						minutesPerOwner = (pixelsPerOwner * (startCol - s.Column + 1)) - 5;
-						columnCount += pixelsPerOwner * s.Column;
+						minutesPerOwner = (pixelsPerOwner * (startCol - s.layoutColumn + 1)) - 5;
+						columnCount += pixelsPerOwner * s.layoutColumn;
 
-						Rectangle rect = new Rectangle(columnCount, s.Y, minutesPerOwner, s.H);
+						Rectangle rect = new Rectangle(columnCount, s.layoutRow, minutesPerOwner, s.layoutRowCount);
 						// AppointmentIsTop is false when the appointment begins above the header
 						// edge, that is, when its top is cut off.
-						if (s.Y < headerHeight + ClientRectangle.Top)
+						if (s.layoutRow < headerHeight + ClientRectangle.Top)
 							ua.AppointmentIsTop = false;
 						else
 							ua.AppointmentIsTop = true;
@@ -1071,13 +1071,13 @@ namespace Janus.Windows.Schedule
 
 						// Appointments lying fully below the view or above the header set the
 						// flags that draw the scroll arrows after the loop.
-						if (minutesPerOwner > 0 && s.H > 0)
+						if (minutesPerOwner > 0 && s.layoutRowCount > 0)
 						{
-							if (s.Y >= GetViewHeight())
+							if (s.layoutRow >= GetViewHeight())
 							{
 								hasBottomHidden = true;
 							}
-							else if (s.Y + s.H <= headerHeight + 5 + ClientRectangle.Top)
+							else if (s.layoutRow + s.layoutRowCount <= headerHeight + 5 + ClientRectangle.Top)
 							{
 								hasTopHidden = true;
 							}
@@ -1234,7 +1234,7 @@ namespace Janus.Windows.Schedule
 
 					UpcomingAppointment nextAp = GetMutableAppointment(appointment);
 					if (nextAp != null)
-						if (day.Date < dates[dates.Count - 1].Date && day.Date < appointment.EndTimeValue.Date)
+						if (day.Date < dates[dates.Count - 1].Date && day.Date < appointment.EndTime.Date)
 							AutoResizeTimeLine(nextAp, day.Date.AddDays(1));
 					return;
 				}
@@ -1253,8 +1253,8 @@ namespace Janus.Windows.Schedule
 		/// <returns>Whether the <see cref="Janus.Windows.Schedule.ScheduleAppointment"/> can occupy the array slots.</returns>
 		internal bool CanOccupie(ScheduleAppointment[] sa, ScheduleAppointment appointment, DateTime date)
 		{
-			int minutes = (int)appointment.GetStartTimeMinutes(date).TotalMinutes;
-			int duration = (int)appointment.GetEndTimeMinutes(date).TotalMinutes;
+			int minutes = (int)appointment.GetStartTimeOfDay(date).TotalMinutes;
+			int duration = (int)appointment.GetDurationOnDay(date).TotalMinutes;
 
 			int renderDuration;
 			int position;

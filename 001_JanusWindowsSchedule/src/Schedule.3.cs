@@ -1004,7 +1004,7 @@ namespace Janus.Windows.Schedule
         	if(appointment == null)
         		return;
 
-            EnsureVisible(appointment.StartTime, GetOwner(appointment.InternalOwner));
+            EnsureVisible(appointment.StartTime, GetOwner(appointment.customObject));
         }
 
         public void EnsureVisible(System.DateTime date)
@@ -1064,14 +1064,14 @@ namespace Janus.Windows.Schedule
               // A resize that ends where it started raises no event and writes nothing back.
               if(draggedAppointment.StartTime != dragStartTime || draggedAppointment.EndTime != dragEndTime)
               {
-                  DateTime newStart = draggedAppointment.InternalStartTime;
-                  DateTime newEnd = draggedAppointment.InternalEndTime;
+                  DateTime newStart = draggedAppointment.startTime;
+                  DateTime newEnd = draggedAppointment.endTime;
                   // The original times are restored before AppointmentChanging is raised, so
                   // handlers see the old values on the appointment and the new value only as
                   // ProposedValue.
-                  draggedAppointment.InternalStartTime = dragStartTime;
-                  draggedAppointment.InternalEndTime = dragEndTime;
-                  draggedAppointment.InternalDuration = aaz;
+                  draggedAppointment.startTime = dragStartTime;
+                  draggedAppointment.endTime = dragEndTime;
+                  draggedAppointment.duration = aaz;
                   bool cancel = false;
                   if(type == AppointmentChange.StartTime)
                   {
@@ -1093,7 +1093,7 @@ namespace Janus.Windows.Schedule
                   // the layout is rebuilt.
                   if (cancel)
                   {
-                      SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
+                      SetAppointmentData(draggedAppointment.dataRow, draggedAppointment, EditType.Change);
                       appointmentsLayoutDirty = true;                      
                       UpdateLayout();
                   }
@@ -1101,10 +1101,10 @@ namespace Janus.Windows.Schedule
                   {
                       // Only the side reported in the event can differ from the drag result,
                       // because the other side keeps the value read before the restore.
-                      draggedAppointment.InternalStartTime = newStart;
-                      draggedAppointment.InternalEndTime = newEnd;                      
+                      draggedAppointment.startTime = newStart;
+                      draggedAppointment.endTime = newEnd;                      
                       appointmentsLayoutDirty = true;                      
-                      SetAppointmentData(draggedAppointment.ParentItem, draggedAppointment, EditType.Change);
+                      SetAppointmentData(draggedAppointment.dataRow, draggedAppointment, EditType.Change);
                       UpdateAppointment(draggedAppointment , type);
                   }
               }
@@ -1147,12 +1147,12 @@ namespace Janus.Windows.Schedule
                     {
                         // A drop outside the dragged appointment's owner writes every selected
                         // appointment back to its data.
-                        if(!abh.Contains(draggedAppointment.InternalOwner))
+                        if(!abh.Contains(draggedAppointment.customObject))
                         {
                             foreach(ScheduleAppointment app in ss)
                             {
                                 appointmentsLayoutDirty = true;
-                                SetAppointmentData(app.ParentItem, app, EditType.Change);
+                                SetAppointmentData(app.dataRow, app, EditType.Change);
                             }
                         }
                     }
@@ -1166,8 +1166,8 @@ namespace Janus.Windows.Schedule
                 // is -2h here and +2h at MoveSelected.
                 if (draggedAppointment.StartTime != dragStartTime)
                 {
-                    DateTime st = draggedAppointment.InternalStartTime;
-                    TimeSpan durat = this.dragStartTime.Subtract(draggedAppointment.InternalStartTime);
+                    DateTime st = draggedAppointment.startTime;
+                    TimeSpan durat = this.dragStartTime.Subtract(draggedAppointment.startTime);
                     // The owner is read before the loop below reassigns InternalOwner on the
                     // selection.
                     ScheduleAppointmentOwner owner = GetOwner(draggedAppointment.Owner);
@@ -1176,12 +1176,12 @@ namespace Janus.Windows.Schedule
                     {                            
                         DateTime start = app.StartTime.Add(durat);
                         DateTime end = start.Add(app.Duration);
-                        app.InternalStartTime = start;                            
-                        app.InternalEndTime = end;
+                        app.startTime = start;                            
+                        app.endTime = end;
                         
                         if (abh != null)
                         {
-                           app.InternalOwner = abh.Value;
+                           app.customObject = abh.Value;
                         } 
                     }
 
@@ -1200,14 +1200,14 @@ namespace Janus.Windows.Schedule
                         MoveSelected(durat, owner);
                     }
                 }                
-                else if(IsResourceAware && abh != null && !abh.Contains(draggedAppointment.InternalOwner))
+                else if(IsResourceAware && abh != null && !abh.Contains(draggedAppointment.customObject))
                 {
                     // The previous owner is captured once and passed to every DroppingAppointment
                     // event.
                     object obj = draggedAppointment.Owner;
                     foreach(ScheduleAppointment app in ss)
                     {
-                        app.InternalOwner = abh.Value;
+                        app.customObject = abh.Value;
                         DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, obj);
                         OnDroppingAppointment(args);
                         if(!args.Cancel)
@@ -1220,7 +1220,7 @@ namespace Janus.Windows.Schedule
                                 if (abh.Contains(app.Owner))
                                 {
                                     appointmentsLayoutDirty = true;
-                                    SetAppointmentData(app.ParentItem, app, EditType.Change);
+                                    SetAppointmentData(app.dataRow, app, EditType.Change);
                                 }
                             }
                         }
@@ -1228,7 +1228,7 @@ namespace Janus.Windows.Schedule
                         {
                             // A cancelled drop writes the stored data back.
                             appointmentsLayoutDirty = true;
-                            SetAppointmentData(app.ParentItem, app, EditType.Change);                                
+                            SetAppointmentData(app.dataRow, app, EditType.Change);                                
                         }
                     }                    
                 }

@@ -209,7 +209,7 @@ namespace Janus.Windows.Schedule
             // Returns true only when abp.startDate equals aax and at least one listed day is
             // missing from zf. An empty list gives false, and every item must be a DateTime or the
             // cast throws.
-            if (this.draggedAppointment.startDate == this.dragStartTime)
+            if (this.draggedAppointment.startTime == this.dragStartTime)
                 foreach (DateTime day in appointments)
                     if (!this.dates.Contains(day))
                         return true;

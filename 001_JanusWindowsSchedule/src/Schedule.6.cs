@@ -1311,7 +1311,7 @@ namespace Janus.Windows.Schedule
                         }
                         // Extra field values are copied only for unbound fields that opt into
                         // copying. They are then cleared because the row now holds them.
-                        if (appointment.HasFieldValues())
+                        if (appointment.HasValues)
                         {
                             foreach (ScheduleField current in this.Fields)
                             {
@@ -1320,7 +1320,7 @@ namespace Janus.Windows.Schedule
                                     this.SetDataMemberValue(obj, current.DataMember, appointment.GetValue(current));
                                 }
                             }
-                            appointment.ClearFieldValues();
+                            appointment.RemoveValues();
                         }
                         appointment.SetBound(true);
                         appointment.schedule = this;

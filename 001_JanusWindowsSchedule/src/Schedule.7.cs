@@ -55,7 +55,7 @@ namespace Janus.Windows.Schedule
 
                     // BeginEdit and EndEdit are called under the same condition, so an edit opened
                     // here is always closed here.
-                    if (!appointment.b() && view is IEditableObject)
+                    if (!appointment.IsEditing && view is IEditableObject)
                         ((IEditableObject)(view)).BeginEdit();
 
                     if (startTimeProperty != null)
@@ -80,7 +80,7 @@ namespace Janus.Windows.Schedule
                             ownerProperty.SetValue(view, obj);
                     }
 
-                    if (!appointment.b() && view is IEditableObject)
+                    if (!appointment.IsEditing && view is IEditableObject)
                         ((IEditableObject)(view)).EndEdit();
 
                     //Check for Filter
@@ -119,7 +119,7 @@ namespace Janus.Windows.Schedule
                     }
 
                     // Calls End Edit
-                    if (!appointment.b())
+                    if (!appointment.IsEditing)
                         listManager.EndCurrentEdit();
                 }
 

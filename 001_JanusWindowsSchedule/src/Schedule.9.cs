@@ -497,9 +497,9 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                if (rk.AppendAppIndex >= 0)
+                if (rk.dataRowIndex >= 0)
                 {
-                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex], field, val);
+                    this.SetDataRowValue(listManager.List[rk.dataRowIndex], field, val);
                 }
             }
         }
@@ -520,9 +520,9 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                if (rk.AppendAppIndex >= 0)
+                if (rk.dataRowIndex >= 0)
                 {
-                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex], fields[field].DataMember , val);
+                    this.SetDataRowValue(listManager.List[rk.dataRowIndex], fields[field].DataMember , val);
                 }
             }
         }
@@ -541,9 +541,9 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                if (rk.AppendAppIndex >= 0)
+                if (rk.dataRowIndex >= 0)
                 {
-                    this.SetDataRowValue(listManager.List[rk.AppendAppIndex],  field.DataMember , val);
+                    this.SetDataRowValue(listManager.List[rk.dataRowIndex],  field.DataMember , val);
                 }
             }
         }
@@ -576,9 +576,9 @@ namespace Janus.Windows.Schedule
             // The row is resolved the same way as in SetAppointmentValue: own DataRow first, then
             // the list entry at AppendAppIndex. If neither exists nothing is written.
             object row = rk.DataRow;
-            if (row == null && rk.AppendAppIndex >= 0)
+            if (row == null && rk.dataRowIndex >= 0)
             {
-                row = listManager.List[rk.AppendAppIndex];
+                row = listManager.List[rk.dataRowIndex];
             }
 
             if (row != null)
@@ -593,9 +593,9 @@ namespace Janus.Windows.Schedule
         internal void AssignAppointmentValue(ScheduleAppointment rk, int field, object val)
         {
             object row = rk.DataRow;
-            if (row == null && rk.AppendAppIndex >= 0)
+            if (row == null && rk.dataRowIndex >= 0)
             {
-                row = listManager.List[rk.AppendAppIndex];
+                row = listManager.List[rk.dataRowIndex];
             }
 
             if (row != null)
@@ -610,9 +610,9 @@ namespace Janus.Windows.Schedule
         internal void AssignAppointmentValue(ScheduleAppointment rk, ScheduleField field, object val)
         {
             object row = rk.DataRow;
-            if (row == null && rk.AppendAppIndex >= 0)
+            if (row == null && rk.dataRowIndex >= 0)
             {
-                row = listManager.List[rk.AppendAppIndex];
+                row = listManager.List[rk.dataRowIndex];
             }
 
             if (row != null)
@@ -667,7 +667,7 @@ namespace Janus.Windows.Schedule
                 // An occurrence of a recurring appointment has no row of its own, so its values
                 // are read from the master appointment, recursively if the master is itself an
                 // occurrence.
-                if (rk.Occurence == RecurrenceState.Occurrence && rk.MasterAppointment != null)
+                if (rk.RecurrenceState == RecurrenceState.Occurrence && rk.MasterAppointment != null)
                 {
                     return GetAppointmentValue(rk.MasterAppointment, field);
                 }
@@ -689,7 +689,7 @@ namespace Janus.Windows.Schedule
                             if (rk.DataRow != null)
                                 val = p.GetValue(rk.DataRow);
                             else
-                                val = p.GetValue(listManager.List[rk.AppendAppIndex]);
+                                val = p.GetValue(listManager.List[rk.dataRowIndex]);
 
                             return val;
                         }

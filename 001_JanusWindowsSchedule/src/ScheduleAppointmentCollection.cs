@@ -1006,7 +1006,7 @@ namespace Janus.Windows.Schedule
 				// When b() holds, the pending row edit is committed here on acceptance and
 				// cancelled in the else branch on rejection. In both cases the links to ajb and
 				// ajq are cleared.
-				if (appointment.b())
+				if (appointment.IsEditing)
 				{
 					if (appointment.DataRow is System.ComponentModel.IEditableObject)
 					{
@@ -1044,7 +1044,7 @@ namespace Janus.Windows.Schedule
 					schedule.u(appointment);
 				}
 			}
-			else if (appointment.b())
+			else if (appointment.IsEditing)
 			{
 				if (appointment.DataRow is System.ComponentModel.IEditableObject)
 				{

@@ -2362,7 +2362,7 @@ namespace Janus.Windows.Schedule
 							nextBox = this.CreateAllDayBox(app);
 							if(nextBox != null)
 							{
-								if(day.GetDate() < schedule.Dates[schedule.Dates.Count - 1].Date && day.GetDate() < app.LastDate.Date)
+								if(day.GetDate() < schedule.Dates[schedule.Dates.Count - 1].Date && day.GetDate() < app.EndTime.Date)
 									this.LayoutAllDayAppointment(nextBox, day.GetDate().AddDays(1), limitDay);
 							}
 							return;
@@ -2644,8 +2644,8 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool IsSlotFree(ScheduleAppointment[] slots, ScheduleAppointment app, DateTime date)
 		{
-			int duration = (int)app.GetDurationOnDate(date).TotalMinutes;
-			int startMinutes = (int)app.GetStartOnDate(date).TotalMinutes;
+			int duration = (int)app.GetDurationOnDay(date).TotalMinutes;
+			int startMinutes = (int)app.GetStartTimeOfDay(date).TotalMinutes;
 			int slotCount = duration / slotMinutes;
 			if(duration % slotMinutes != 0 || startMinutes % slotMinutes != 0)
 				slotCount++;
@@ -2686,8 +2686,8 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void PlaceAppointment(ScheduleAppointment[] slots, ScheduleAppointment app, DateTime date, DayColumn day)
 		{
-			int duration = (int)app.GetDurationOnDate(date).TotalMinutes;
-			int startMinutes = (int)app.GetStartOnDate(date).TotalMinutes;
+			int duration = (int)app.GetDurationOnDay(date).TotalMinutes;
+			int startMinutes = (int)app.GetStartTimeOfDay(date).TotalMinutes;
 			int firstSlot = startMinutes / slotMinutes;
 			int startOffset = (int)StartTime.TotalMinutes / slotMinutes * rowHeight;
 			// The slot count includes the part of the first slot before the start. For example,
@@ -2704,9 +2704,9 @@ namespace Janus.Windows.Schedule
 				for(int i = firstSlot; i < firstSlot + slotCount; i++)
 					slots[i] = app;
 				// The column index is found by reference in slotColumns.
-				app.LayoutColumn = slotColumns.IndexOf(slots);
-				app.LayoutTop = firstSlot * rowHeight - startOffset + top;
-				app.LayoutHeight = slotCount * rowHeight;
+				app.layoutColumn = slotColumns.IndexOf(slots);
+				app.layoutRow = firstSlot * rowHeight - startOffset + top;
+				app.layoutRowCount = slotCount * rowHeight;
 				this.AddAppointmentBox(app, date, firstSlot, slotCount, day);
 				return;
 			}
@@ -3003,8 +3003,8 @@ namespace Janus.Windows.Schedule
 			ArrayList ar = schedule.DisplayedAppointments;
 			foreach(AppointmentRenderer box in ar)
 			{
-				if(box.Appointment.GetDisplayBounds().Bottom > maxHeight)
-					maxHeight = box.Appointment.GetDisplayBounds().Bottom;
+				if(box.Appointment.ChildRectangle.Bottom > maxHeight)
+					maxHeight = box.Appointment.ChildRectangle.Bottom;
 			}
 			return maxHeight;
 		}
