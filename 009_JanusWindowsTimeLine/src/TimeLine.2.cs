@@ -385,7 +385,7 @@ namespace Janus.Windows.TimeLine
 				if (value != null)
 				{
 					filterCondition = new TimeLineFilterCondition();
-			        filterCondition.FilterCondition.Owner = this;
+			        filterCondition.FilterCondition.owner = this;
 				    value.DeserializeObject(((TimeLineFilterCondition)filterCondition));
 					ResetTimeLineFilter();
 				}

@@ -345,7 +345,7 @@ namespace Janus.Windows.TimeLine
             // passes.
             if (FilterConditionApplied != null)
             {
-                if (FilterConditionApplied.b(item))
+                if (FilterConditionApplied.match(item))
                 {
                     this.items.InnerAdd(item);
                 }
@@ -1091,7 +1091,7 @@ namespace Janus.Windows.TimeLine
                     WireListEvents();
                 }
                 // The row is shown only when no filter is applied or the item passes it.
-                if (FilterConditionApplied == null || FilterConditionApplied.b(item))
+                if (FilterConditionApplied == null || FilterConditionApplied.match(item))
                 {
                     AddItemRow(item);
                 }
@@ -1162,7 +1162,7 @@ namespace Janus.Windows.TimeLine
                 TimeLineItem timeLineItem = layoutItems.GetItemWithOwnerIndex(index);
                 if (timeLineItem != null)
                 {
-                    if (!FilterConditionApplied.b(timeLineItem))
+                    if (!FilterConditionApplied.match(timeLineItem))
                     {
                         if (this.items.Contains(timeLineItem))
                         {
@@ -1279,7 +1279,7 @@ namespace Janus.Windows.TimeLine
                         // item that is read, including those the filter then keeps out of this.items and
                         // out of the rows.
                         OnItemRead(new ItemEventArgs(timeLineItem));
-                        if (FilterConditionApplied != null && !FilterConditionApplied.b(timeLineItem))
+                        if (FilterConditionApplied != null && !FilterConditionApplied.match(timeLineItem))
                         {
                             break;
                         }

@@ -579,7 +579,7 @@ namespace Janus.Windows.TimeLine
                     {
                         if (filterCondition is TimeLineFilterCondition)
                         {
-                            ((TimeLineFilterCondition)filterCondition).timeLine = null;
+                            ((TimeLineFilterCondition)filterCondition).owner = null;
                         }
                         else
                         {
@@ -597,7 +597,7 @@ namespace Janus.Windows.TimeLine
                         {
                             if (filterCondition is TimeLineFilterCondition)
                             {
-                                ((TimeLineFilterCondition)filterCondition).timeLine = this;
+                                ((TimeLineFilterCondition)filterCondition).owner = this;
                             }
                             else
                             {

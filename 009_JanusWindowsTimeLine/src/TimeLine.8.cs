@@ -215,7 +215,7 @@ namespace Janus.Windows.TimeLine
 					// passed to layoutItems. Adds from other sources go straight to f.
 					if (obj == this.items)
 					{
-						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.b(timeLineItem))
+						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.match(timeLineItem))
 						{
 							this.items.InnerRemove(timeLineItem);
 						}

@@ -50,7 +50,7 @@ namespace Janus.Windows.TimeLine
                 // The filter condition gets its owner before its own content is read, so the reuse
                 // and ownership checks apply to it during deserialization.
                 this.innerFilterCondition = new TimeLineFilterCondition();
-                this.innerFilterCondition.innerOwner = this;
+                this.innerFilterCondition.owner = this;
                 filterConditionValue.DeserializeObject(this.innerFilterCondition);
             }
             else
@@ -220,10 +220,10 @@ namespace Janus.Windows.TimeLine
                     // The old filter condition is released before the new one is attached, so the
                     // old one can then be reused elsewhere.
                     if (innerFilterCondition != null)
-                        innerFilterCondition.innerOwner = null;
+                        innerFilterCondition.owner = null;
                     innerFilterCondition = value;
                     if (innerFilterCondition != null)
-                        innerFilterCondition.innerOwner = this;
+                        innerFilterCondition.owner = this;
                 }
             }
         }

@@ -262,10 +262,10 @@ namespace Janus.Windows.TimeLine
 				if (aggregateFunction != AggregateFunction.Count)
 					return false;
 
-				if (filterCondition != null && !filterCondition.a(e))
+				if (filterCondition != null && !filterCondition.IsValidForTimeLine(e))
 					return false;
 			}
-			else if (filterCondition != null && !filterCondition.a(field.TimeLine))
+			else if (filterCondition != null && !filterCondition.IsValidForTimeLine(field.TimeLine))
 				return false;
 
 			return true;

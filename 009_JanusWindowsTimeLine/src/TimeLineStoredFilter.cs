@@ -66,7 +66,7 @@ namespace Janus.Windows.TimeLine
             if (o != null)
             {
                 filterCondition = new TimeLineFilterCondition();
-                filterCondition.filter = this;
+                filterCondition.owner = this;
                 o.DeserializeObject(filterCondition);
             }
         }
@@ -194,7 +194,7 @@ namespace Janus.Windows.TimeLine
                 // A condition can belong to one stored filter at most. Assigning a new one does
                 // not clear the filter link on the old one, so the old one cannot be reused until
                 // that link is cleared.
-                if (value != null && value.filter != null)
+                if (value != null && value.owner != null)
                 {
                     throw new InvalidOperationException("A TimeLineFilterCondition cannot assigned to more than one TimeLineStoredFilter instance. Set the value of the FilterCondition property to null to remove the current selected instance");
                 }
@@ -203,7 +203,7 @@ namespace Janus.Windows.TimeLine
                     filterCondition = value;
                     if (filterCondition != null)
                     {
-                        filterCondition.filter = this;
+                        filterCondition.owner = this;
                     }
                 }
 
