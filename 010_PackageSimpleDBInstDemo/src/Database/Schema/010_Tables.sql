@@ -1396,6 +1396,13 @@ CREATE TABLE [dbo].[tblNeighborhood] (
 )
 GO
 
+CREATE TABLE [dbo].[tblNextUniqueCodes] (
+	[TableName] varchar(100) NOT NULL,
+	[ColumnName] varchar(100) NOT NULL,
+	[NextUC] int NULL
+)
+GO
+
 CREATE TABLE [dbo].[tblNotes] (
 	[NoteUC] int NOT NULL PRIMARY KEY,
 	[NoteTableUC_FK] int NULL,
