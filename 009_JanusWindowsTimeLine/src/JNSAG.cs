@@ -968,8 +968,8 @@ namespace Janus.Windows.TimeLine
 			else if (value is TimeLineFormatStyle)
 			{
 				TimeLineFormatStyle style = (TimeLineFormatStyle) value;
-				if (style._timeLine == timeLine)
-					returnString = style._control;
+				if (style.owner == timeLine)
+					returnString = style.Key;
 			}
 			return returnString;
 		}

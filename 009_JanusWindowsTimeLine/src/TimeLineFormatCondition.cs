@@ -306,10 +306,10 @@ namespace Janus.Windows.TimeLine
             newItem.innerFormatStyle = FormatStyle.InnerValue();
             // The copied styles are pointed at the new condition so that changes to them refer to
             // the clone and not to the source.
-            newItem.innerFormatStyle.handle = newItem;
+            newItem.innerFormatStyle.owner = newItem;
             newItem.innerIndex = -1;
             newItem.innerItemsBarFormatStyle = ItemsBarFormatStyle.InnerValue();
-            newItem.innerItemsBarFormatStyle.handle = newItem;
+            newItem.innerItemsBarFormatStyle.owner = newItem;
             newItem.innerKey = innerKey;
             return newItem;
         }

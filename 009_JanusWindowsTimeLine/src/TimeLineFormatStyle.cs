@@ -159,6 +159,18 @@ namespace Janus.Windows.TimeLine
         private TriState fontStrikeout;
         private PredefinedStyle predefinedStyle;
         internal JNSAA owner;
+
+        private string key = "";
+
+        /// <summary>
+        /// The name the TimeLine gives one of its own styles ("GroupRowStyle", "ItemStyle", ...),
+        /// shown for the style by GetObjectDisplayName.
+        /// </summary>
+        internal string Key
+        {
+            get { return this.key; }
+            set { this.key = value; }
+        }
         internal VisualStyle visualStyle = VisualStyle.Standard;
 		#region BackgroundImage
 

@@ -41,7 +41,7 @@ namespace Janus.Windows.TimeLine
 			// The restored style is pointed back at this range, so ShouldSerializeFormatStyle
 			// treats it as owned.
 			if (formatStyle != null)
-				formatStyle.aho = this;
+				formatStyle.owner = this;
 
 			dayOfWeek = (DayOfWeek) JanusLayoutReader.GetPropertyValue(info, "DayOfWeek", typeof (DayOfWeek), DayOfWeek.Monday);
 			startTime = (TimeSpan) JanusLayoutReader.GetPropertyValue(info, "StartTime", typeof (TimeSpan), new TimeSpan(8, 0, 0));
@@ -133,7 +133,7 @@ namespace Janus.Windows.TimeLine
 			if (formatStyle != null)
 			{
 				t.formatStyle = formatStyle.aqv();
-				t.formatStyle.aho = t;
+				t.formatStyle.owner = t;
 			}
 			t.key = key;
 			t.startTime = startTime;
@@ -266,7 +266,7 @@ namespace Janus.Windows.TimeLine
 			if (formatStyle == null)
 				return false;
 
-			if (formatStyle.aho == this && formatStyle.HasResourceValues())
+			if (formatStyle.owner == this && formatStyle.HasResourceValues())
 				return false;
 
 			return true;

@@ -908,11 +908,11 @@ namespace Janus.Windows.TimeLine
             // The styles are copied and re-owned, so edits to the clone do not change the source's
             // styles.
             item.formatStyle = new TimeLineFormatStyle(this.FormatStyle);
-			item.formatStyle.Owner = item;
+			item.formatStyle.owner = item;
             item.image = this.Image;
             item.imageIndex = this.ImageIndex;
             item.itemBarFormatStyle = new TimeLineFormatStyle(this.ItemBarFomatStyle);
-            item.itemBarFormatStyle.Owner = item;
+            item.itemBarFormatStyle.owner = item;
             item.key = this.Key;
             item.selected = this.Selected;
             item.startTime = this.StartTime;
