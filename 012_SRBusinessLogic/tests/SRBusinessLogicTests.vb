@@ -44,3 +44,41 @@ Public Class SRBLUserSecurityTests
         Assert.Throws(Of SRBLExceptionDefaultUserID)(Sub() Create("Default123", "secret"))
     End Sub
 End Class
+
+''' <summary>
+''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the program's
+''' database installed.
+''' </summary>
+Public Class SRBLCommissionsTests
+    Public Sub New()
+        ZallaLix.clsSYSATRAGlobal.DBServer = "127.0.0.1," & Environment.GetEnvironmentVariable("SQLSTUB_PORT")
+        ZallaLix.clsSYSATRAGlobal.DBDatabase = "RealEstate2002"
+        ZallaLix.clsSYSATRAGlobal.DBDecryptLogin = "sa"
+        ZallaLix.clsSYSATRAGlobal.DBDecrytPassword = "sa"
+    End Sub
+
+    Private Shared Function Split(ByVal kind As Integer, ByVal amount As String) As ZallaLix.clsCommissionDetails
+        Return New ZallaLix.clsCommissionDetails With {.CommissionDetailsCommissionBreakDownTypeUC_FK = kind, .CommissionDetailsFeeAmount = amount, .CommissionDetailsFeePercent = "0", .CommissionDetailsCommissionPercentTypeUC_FK = "1"}
+    End Function
+
+    ' A 15,000 fee on a bid split 1,000 to a third party (kind 1) and 2,500 + 500 inside the firm (kind 2).
+    <Fact>
+    Public Sub SavedCommissionComesBackWithItsSplitsTotalledByKind()
+        Dim bl As New SRBLCommissions
+        Dim record As Integer = New Random().Next(100000, 900000)
+        Dim c As New ZallaLix.clsCommissions With {.CommissionDealUC_FK = 1, .CommissionTableUC_FK = 11, .CommissionRecordUC_FK = record,
+            .CommissionBusinessAmount = "250000", .CommissionFeePercent = "6", .CommissionFeeDollar = "15000", .CommissionFeeEnteredValue = 1,
+            .CommissionWhoEnteredUserLogin_FK = "admin", .CommissionDetailsCollection = New ZallaLix.clsCommissionDetailsCollection}
+        c.CommissionDetailsCollection.Add(Split(1, "1000"))
+        c.CommissionDetailsCollection.Add(Split(2, "2500"))
+        c.CommissionDetailsCollection.Add(Split(2, "500"))
+        Dim uc As Long = bl.SaveCommissions(c)
+
+        Dim saved As ZallaLix.clsCommissions = bl.GetCommissions(11, record)
+        Assert.Equal(uc, CLng(saved.CommissionUC))
+        Assert.Equal(1000.0, Val(saved.TotalThirdPartySplits))
+        Assert.Equal(3000.0, Val(saved.TotalInternalSplits))
+        Assert.Equal(3, saved.CommissionDetailsCollection.Count)
+        Assert.Null(bl.GetCommissions(11, record + 1))
+    End Sub
+End Class
