@@ -235,8 +235,8 @@ namespace Janus.Windows.TimeLine
         [Category("TimeLine Items"), DefaultValue(ItemToolTip.UseToolTipText), Description("Specifies what will be the text for the tooltip of the items")]
         public ItemToolTip ItemToolTip
         {
-            get { return itemsGroupsPrefix; }
-            set { itemsGroupsPrefix = value; }
+            get { return itemToolTip; }
+            set { itemToolTip = value; }
         }
 
         #endregion

@@ -211,7 +211,7 @@ namespace Janus.Windows.TimeLine
         // that read them).
         private static readonly object licenseLockKey = new object();
         private bool calendarDropped;
-        private double intervalWidth;
+        private int intervalWidth;
         private bool forceDropOnIntervals;
         private bool dropDownNavigator;
         private bool layoutApplied = true;
@@ -265,8 +265,7 @@ namespace Janus.Windows.TimeLine
         private BindingMemberInfo toolTipMember;
         private bool changingDataSource;
         private System.Data.DataTable internalDataTable;
-        private string itemsImageField = string.Empty;
-        private string itemsGroupsPrefix = string.Empty;
+        private TimeLineField itemsImageField;
         private bool needToFillData;
         private bool needToInitialize;
         private bool tempSerializing;
