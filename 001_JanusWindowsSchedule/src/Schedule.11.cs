@@ -44,14 +44,14 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.currentOwner;
+				return this.selectedOwner;
 			}
 			set
 			{
 				// Assigning the current owner again does nothing and raises no event. In
 				// DisplayOne mode the owner must be non-null and belong to this schedule.
 				// Otherwise null is allowed, but a non-null owner must be visible.
-				if (this.currentOwner != value)
+				if (this.selectedOwner != value)
 				{
 					if (DisplayOne)
 					{
@@ -72,7 +72,7 @@ namespace Janus.Windows.Schedule
 						}
 					}
 
-					this.currentOwner = value;
+					this.selectedOwner = value;
 
 					// Resource selections are kept only while the user is modifying resources;
 					// every other owner change clears them.
@@ -282,7 +282,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal Pen GetAppOutLine()
 		{
-			if ( this.appOutLine  == null)
+			if ( this.outLinePen  == null)
 			{
 				if (this.IsAreaControlByTheme(ThemedArea.AppointmetsOutLine))
 				{
@@ -304,14 +304,14 @@ namespace Janus.Windows.Schedule
                     }
 					
 
-					this.appOutLine = this.imgMatrix.ToGradientPen();
+					this.outLinePen = this.imgMatrix.ToGradientPen();
 				}
 				else
 				{
-					this.appOutLine = new Pen(this.appointmentBorderColor);	
+					this.outLinePen = new Pen(this.appointmentBorderColor);	
 				}
 			}
-			return appOutLine ;
+			return outLinePen ;
 		}
 
 		private void DrawGridWeek(System.Drawing.Graphics grfx, System.Drawing.Rectangle clippingRegion)
@@ -582,7 +582,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return this.headerAppearance;
+				return this.appearance;
 			}
 			set
 			{
@@ -592,14 +592,14 @@ namespace Janus.Windows.Schedule
 				{
 					throw new InvalidEnumArgumentException();
 				}
-				if (this.headerAppearance != value)
+				if (this.appearance != value)
 				{
-					this.headerAppearance = value;
+					this.appearance = value;
 					this.Invalidate();
 					if(this.ScheduleView == Janus.Windows.Schedule.ScheduleView.DayView
-						&&this.dayHeaderArea != null)
+						&&this.headerControl != null)
 					{
-						this.dayHeaderArea.Invalidate();
+						this.headerControl.Invalidate();
 					}
 				}
 			}
@@ -812,15 +812,15 @@ namespace Janus.Windows.Schedule
 
 				if (this.view == Janus.Windows.Schedule.ScheduleView.DayView )
 				{
-					if (this.dayHeaderArea != null)
+					if (this.headerControl != null)
 					{
-						if (this.dayHeaderArea.Bounds.Contains(x, y))
+						if (this.headerControl.Bounds.Contains(x, y))
 						{
-							if (this.dayHeaderArea.GetHeaderAt(new Point(x, y)) != null )
+							if (this.headerControl.GetHeaderAt(new Point(x, y)) != null )
 							{
 								return Janus.Windows.Schedule.HitTest.Header;
 							}
-							foreach(MonthArea monthArea in this.dayHeaderArea.MonthAreas)
+							foreach(MonthArea monthArea in this.headerControl.MonthAreas)
 							{
 								if (monthArea.Bounds.Contains(x, y))
 								{
@@ -834,9 +834,9 @@ namespace Janus.Windows.Schedule
 						// TimeNavigatorBottomPos, and rowHeaderAreaWidth - 5 wide; a width of 60
 						// gives 55 pixels.
 						Rectangle bounds = new Rectangle(this.ClientRectangle.Left,
-							this.dayHeaderArea.Bottom,
+							this.headerControl.Bottom,
 							this.rowHeaderAreaWidth - 5,
-							this.TimeNavigatorBottomPos - this.dayHeaderArea.Bottom);
+							this.TimeNavigatorBottomPos - this.headerControl.Bottom);
 
 						if (bounds.Contains(x, y))
 						{
@@ -1229,7 +1229,7 @@ namespace Janus.Windows.Schedule
 
 
 			int appPos ;
-			if (this.headerAppearance == Appearance.FlatBorderless)
+			if (this.appearance == Appearance.FlatBorderless)
 			{
 				// FlatBorderless draws one vertical line at half the client width; an
 				// 800-pixel-wide control gets it at x = 400.
@@ -1309,9 +1309,9 @@ namespace Janus.Windows.Schedule
 			{
 				app.Bounds = Rectangle.Empty;
 			}
-			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView && this.dayHeaderArea != null)
+			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView && this.headerControl != null)
 			{
-				this.dayHeaderArea.HasLayoutUpdated = true;
+				this.headerControl.HasLayoutUpdated = true;
 			}
 			this.Invalidate(true);
 		}
@@ -1325,16 +1325,16 @@ namespace Janus.Windows.Schedule
 			{
 				if (sender.RecurrencePattern == null)
 				{
-                    if (this.masterAppointmentsWithRecurrence.Contains(sender))
+                    if (this.recurrenceAppointments.Contains(sender))
                     {
-                        this.masterAppointmentsWithRecurrence.Remove(sender);
+                        this.recurrenceAppointments.Remove(sender);
                     }
 				}
 				else
 				{
-					if (!this.masterAppointmentsWithRecurrence.Contains(sender))
+					if (!this.recurrenceAppointments.Contains(sender))
 					{
-						this.masterAppointmentsWithRecurrence.Add(sender);
+						this.recurrenceAppointments.Add(sender);
 					}
 				}
 			}
@@ -1362,13 +1362,13 @@ namespace Janus.Windows.Schedule
 					{
 						// An appointment is registered as a master only once. Recurring ones are
 						// entered into the recurrence list first.
-						if (!this.masterAppointments.Contains(app))
+						if (!this.recurrenceAppointments.Contains(app))
 						{
 							if (app.RecurrencePattern != null)
 							{	
 								this.RefreshAppointments(app, false);
 							}
-							this.masterAppointments.AddMaster(app);
+							this.recurrenceAppointments.AddMaster(app);
 						}
 
 
@@ -1428,7 +1428,7 @@ namespace Janus.Windows.Schedule
 							&& app.RecurrencePattern.Exceptions.Count > 0)
 						{
 							foreach (RecurrenceException ex in app.RecurrencePattern.Exceptions)
-								this.masterAppointments.Add(ex.Appointment);
+								this.recurrenceAppointments.Add(ex.Appointment);
 						}
 
 					}
@@ -1449,10 +1449,10 @@ namespace Janus.Windows.Schedule
 					{
 						this.DeselectAppointment(app);
 					}
-					if (app.RecurrencePattern != null && this.masterAppointmentsWithRecurrence.Contains(app) )
+					if (app.RecurrencePattern != null && this.recurrenceAppointments.Contains(app) )
 					{
 						app.RecurrencePattern = null;
-                        if (this.masterAppointmentsWithRecurrence.Contains(app))
+                        if (this.recurrenceAppointments.Contains(app))
 						{
 							this.RefreshAppointments(app, true);
 						}
@@ -1470,7 +1470,7 @@ namespace Janus.Windows.Schedule
 						this.InternalRemove (app);
 						app.Index = index;
 
-						this.masterAppointments.Remove(app);
+						this.recurrenceAppointments.Remove(app);
 					}
 					else
 					{

@@ -61,7 +61,7 @@ namespace Janus.Windows.Schedule
 				// Restore previous position
 				if (allowDragCopy)
 				{
-					selection.UpdateActions();
+					selectedAppointments.UpdateActions();
 
 					foreach (ScheduleAppointment copy in draggedAppointments)
 					{
@@ -69,11 +69,11 @@ namespace Janus.Windows.Schedule
 										copy.sourceAppointment.EndTime,
 										copy.sourceAppointment.Owner);
 						
-						appointmentList.Remove(copy);
+						appointments.Remove(copy);
 						if (copy == currentAppointment)
 							currentAppointment = copy.sourceAppointment;
 
-						selection.Add(copy.sourceAppointment);
+						selectedAppointments.Add(copy.sourceAppointment);
 					}
 					isDragCopy = false;
 				}
@@ -82,7 +82,7 @@ namespace Janus.Windows.Schedule
 					// The selection is walked from a copy, so changes SetSelected may make to it
 					// do not affect the loop.
 					ArrayList orderedList = new ArrayList();
-					foreach (ScheduleAppointment s in selection)
+					foreach (ScheduleAppointment s in selectedAppointments)
 						orderedList.Add(s);
 
 					foreach (ScheduleAppointment saux in orderedList)
@@ -176,17 +176,17 @@ namespace Janus.Windows.Schedule
 					// from repeating on every query.
 					if (Control.ModifierKeys != Keys.Control && ! dragCopyReverted)
 					{
-						selection.UpdateActions();
+						selectedAppointments.UpdateActions();
 
 						foreach (ScheduleAppointment sa in draggedAppointments)
 						{
-							appointmentList.Remove(sa);
+							appointments.Remove(sa);
 							sa.sourceAppointment.InitializerDate(sa.StartTime, sa.EndTime, sa.Owner);
 							
 							if (sa == currentAppointment)
 								currentAppointment = sa.sourceAppointment;
 							
-							selection.Add(sa.sourceAppointment);
+							selectedAppointments.Add(sa.sourceAppointment);
 						}
 
 						
@@ -199,7 +199,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (dragCopyReverted && Control.ModifierKeys == Keys.Control)
 					{
-						selection.UpdateActions();
+						selectedAppointments.UpdateActions();
                         for (int i = 0; i < draggedAppointments.Count; ++i)
                         {
 							ScheduleAppointment sa = (ScheduleAppointment)draggedAppointments[i];
@@ -210,7 +210,7 @@ namespace Janus.Windows.Schedule
 							if (sa.sourceAppointment == currentAppointment)
 								currentAppointment = sa;
 							
-							appointmentList.AddInternal(sa);
+							appointments.AddInternal(sa);
 							SelectedAppointments.Add(sa);
 						}
 
@@ -331,18 +331,18 @@ namespace Janus.Windows.Schedule
             // to the plain back colour.
             if (visualStyle == VisualStyle.Office2003)
 			{
-				if (!captionStyle.BackColorGradient.IsEmpty)
-					return captionStyle.BackColorGradient;
+				if (!headersFormatStyle.BackColorGradient.IsEmpty)
+					return headersFormatStyle.BackColorGradient;
 			}
 
-			return captionStyle.BackColor;
+			return headersFormatStyle.BackColor;
 		}
 
 		internal Color CaptionForeColor
 		{
 			get
 			{
-				Color textColor = captionStyle.ForeColor;
+				Color textColor = headersFormatStyle.ForeColor;
 				// An unset caption fore colour falls back to the control's ForeColor.
 				if(textColor == Color.Empty)
 					textColor = ForeColor;
@@ -571,7 +571,7 @@ namespace Janus.Windows.Schedule
 			DateTime td = DateTime.MaxValue;
 			DateTime next = DateTime.MaxValue;
 			
-			foreach(ScheduleAppointment sa in appointmentList)
+			foreach(ScheduleAppointment sa in appointments)
 			{
 				if(!sa.HasReminder())
 					continue;

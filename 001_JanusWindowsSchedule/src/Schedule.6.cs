@@ -58,10 +58,10 @@ namespace Janus.Windows.Schedule
                     }
                     // A header click selects whole days. Only the x position is tested against
                     // each day.
-                    if (this.headerArea != null && this.headerArea.Bounds.Contains(mouseDownPoint))
+                    if (this.headerControl != null && this.headerControl.Bounds.Contains(mouseDownPoint))
                     {
                         DateTime headerDate = DateTime.MinValue;
-                        foreach (DayColumn dayItem in this.headerArea.DayItems)
+                        foreach (DayColumn dayItem in this.headerControl.DayItems)
                         {
                             if (dayItem.Bounds.Contains(e.X, dayItem.Bounds.Top))
                             {
@@ -195,9 +195,9 @@ namespace Janus.Windows.Schedule
                         break;
                     }
                 }
-                if (this.view == ScheduleView.DayView && this.headerArea != null)
+                if (this.view == ScheduleView.DayView && this.headerControl != null)
                 {
-                    Rectangle bounds = this.headerArea.Bounds;
+                    Rectangle bounds = this.headerControl.Bounds;
                     if (bounds.Contains(mouseDownPoint))
                     {
                         foreach (ScheduleAppointmentBar current2 in this.headerAppointmentBars)
@@ -499,7 +499,7 @@ namespace Janus.Windows.Schedule
                 // For a Sunday-based week in week view, or with a compressed weekend, this also
                 // sets actualFirstDayOfWeek to Monday as a side effect, and the start index
                 // becomes 2.
-                if ((this.compressWeekend || this.view == ScheduleView.WeekView) && this.view != ScheduleView.DayView && this.firstDayOfWeek == ScheduleDayOfWeek.Sunday)
+                if ((this.compressWeekEnds || this.view == ScheduleView.WeekView) && this.view != ScheduleView.DayView && this.firstDayOfWeek == ScheduleDayOfWeek.Sunday)
                 {
                     this.actualFirstDayOfWeek = ScheduleDayOfWeek.Monday;
                     day_of_week = this.GetDayIndex(dateTime.DayOfWeek);
@@ -599,7 +599,7 @@ namespace Janus.Windows.Schedule
                 return null;
             }
             int index = (high + low) / 2;
-            DayColumn appointmentCalendarItem = this.dateItems.GetItem(index);
+            DayColumn appointmentCalendarItem = this.dateItems[index];
             int num = appointmentCalendarItem.GetDate().CompareTo(dateTime);
             if (num == 0)
             {
@@ -627,7 +627,7 @@ namespace Janus.Windows.Schedule
                 appointmentCalendarItem.GetFormatStyle().BackColor = backColor;
                 // InsertSorted keeps dateItems in date order, which FindDateItem's binary search
                 // depends on.
-                this.dateItems.InsertSorted(appointmentCalendarItem, 0, this.dateItems.Count - 1, this.dateItems.Count);
+                this.dateItems._Insert(appointmentCalendarItem, 0, this.dateItems.Count - 1, this.dateItems.Count);
                 this.InvalidateDates();
                 return;
             }
@@ -651,7 +651,7 @@ namespace Janus.Windows.Schedule
                 appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(new ScheduleFormatStyle(this, PredefinedStyle.None));
                 appointmentCalendarItem.GetFormatStyle().ForeColor = foreColor;
-                this.dateItems.AddItem(appointmentCalendarItem);
+                this.dateItems.Add(appointmentCalendarItem);
                 this.InvalidateDates();
                 return;
             }
@@ -677,7 +677,7 @@ namespace Janus.Windows.Schedule
             {
                 appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(style);
-                this.dateItems.AddItem(appointmentCalendarItem);
+                this.dateItems.Add(appointmentCalendarItem);
                 this.InvalidateDates();
                 return;
             }
@@ -698,7 +698,7 @@ namespace Janus.Windows.Schedule
             foreach (DayCaptionHeader current in this.dayCaptions)
             {
                 string text;
-                if (this.compressWeekend && current.GetDayOfWeek() == DayOfWeek.Saturday)
+                if (this.compressWeekEnds && current.GetDayOfWeek() == DayOfWeek.Saturday)
                 {
                     text = currentInfo.GetDayName(current.GetDayOfWeek()) + " / " + currentInfo.GetDayName(DayOfWeek.Sunday);
                 }
@@ -720,7 +720,7 @@ namespace Janus.Windows.Schedule
                 foreach (DayCaptionHeader current2 in this.dayCaptions)
                 {
                     string text;
-                    if (this.compressWeekend && current2.GetDayOfWeek() == DayOfWeek.Saturday)
+                    if (this.compressWeekEnds && current2.GetDayOfWeek() == DayOfWeek.Saturday)
                     {
                         text = currentInfo.GetAbbreviatedDayName(current2.GetDayOfWeek()) + " / " + currentInfo.GetAbbreviatedDayName(DayOfWeek.Sunday);
                     }
@@ -862,7 +862,7 @@ namespace Janus.Windows.Schedule
             int num7 = base.ClientRectangle.Height % 3;
             num6++;
             num7++;
-            this.layoutItems.ResetItems();
+            this.layoutItems._Clear();
             Rectangle bounds = Rectangle.Empty;
             int num8 = num2 / 2;
             int num9 = num2 % 2;
@@ -939,7 +939,7 @@ namespace Janus.Windows.Schedule
                 if (this.IsGroupedByOwner()) {
                     appointmentCalendarItem.SetOwner(this.CurrentOwner);
                 }
-                this.layoutItems.AddItem(appointmentCalendarItem);
+                this.dateItems.Add(appointmentCalendarItem);
             }
             this.CreateDateCaptions(graphics);
             this.LayoutAppointments();
@@ -1016,7 +1016,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private void AddAppointmentFromSource(int index) {
             ScheduleAppointment scheduleAppointment = null;
-            if (this.startField != null) {
+            if (this.startTimeProperty != null) {
                 object obj;
                 object obj2;
                 object obj3;
@@ -1025,31 +1025,31 @@ namespace Janus.Windows.Schedule
                 DateTime value = DateTime.MinValue;
                 DateTime minValue = DateTime.MinValue;
                 string text = "";
-                obj = this.startField.GetValue(this.currencyManager.List[index]);
+                obj = this.startTimeProperty.GetValue(this.currencyManager.List[index]);
                 string text2 = "";
                 if (obj != null && obj != DBNull.Value) {
                     value = (DateTime)obj;
                 }
-                if (this.endField != null) {
-                    obj2 = this.endField.GetValue(this.currencyManager.List[index]);
+                if (this.endTimeProperty != null) {
+                    obj2 = this.endTimeProperty.GetValue(this.currencyManager.List[index]);
                     if (obj2 != null && obj2 != DBNull.Value) {
                         minValue = (DateTime)obj2;
                     }
                 }
-                if (this.textField != null) {
-                    obj3 = this.textField.GetValue(this.currencyManager.List[index]);
+                if (this.textProperty != null) {
+                    obj3 = this.textProperty.GetValue(this.currencyManager.List[index]);
                     if (obj3 != null && obj3 != DBNull.Value) {
                         text = (string)obj3;
                     }
                 }
-                if (this.descriptionField != null) {
-                    obj4 = this.descriptionField.GetValue(this.currencyManager.List[index]);
+                if (this.descriptionProperty != null) {
+                    obj4 = this.descriptionProperty.GetValue(this.currencyManager.List[index]);
                     if (obj4 != null && obj4 != DBNull.Value) {
                         text2 = (string)obj4;
                     }
                 }
-                if (this.ownerField != null) {
-                    obj5 = this.ownerField.GetValue(this.currencyManager.List[index]);
+                if (this.ownerProperty != null) {
+                    obj5 = this.ownerProperty.GetValue(this.currencyManager.List[index]);
                 }
                 if (minValue != DateTime.MinValue) {
                     scheduleAppointment = new ScheduleAppointment(value, minValue, text);
@@ -1062,8 +1062,8 @@ namespace Janus.Windows.Schedule
                     scheduleAppointment.Owner = obj5;
                 }
                 scheduleAppointment.Description = text2;
-                if (this.recurrenceField != null) {
-                    object value2 = this.recurrenceField.GetValue(this.currencyManager.List[index]);
+                if (this.recurrenceInfoProperty != null) {
+                    object value2 = this.recurrenceInfoProperty.GetValue(this.currencyManager.List[index]);
                     // Only non-empty string values are parsed. Recurrence text that fails to parse
                     // leaves the appointment with no pattern. Settings text that fails to parse is
                     // ignored.
@@ -1079,8 +1079,8 @@ namespace Janus.Windows.Schedule
                         }
                     }
                 }
-                if (this.settingsField != null) {
-                    object value3 = this.settingsField.GetValue(this.currencyManager.List[index]);
+                if (this.settingsProperty != null) {
+                    object value3 = this.settingsProperty.GetValue(this.currencyManager.List[index]);
                     if (value3 != null && value3.GetType() == typeof(string)) {
                         string text4 = (string)value3;
                         if (text4.Length > 0) {
@@ -1268,7 +1268,7 @@ namespace Janus.Windows.Schedule
                     {
                         flag = true;
                     }
-                    if (this.startField != null)
+                    if (this.startTimeProperty != null)
                     {
                         appointment.dataRow = obj;
                         // An exception created here with no index takes the last row of the list
@@ -1277,37 +1277,37 @@ namespace Janus.Windows.Schedule
                         {
                             appointment.dataRowIndex = this.currencyManager.List.Count - 1;
                         }
-                        this.startField.SetValue(obj, appointment.StartTime);
-                        if (this.endField != null)
+                        this.startTimeProperty.SetValue(obj, appointment.StartTime);
+                        if (this.endTimeProperty != null)
                         {
-                            this.endField.SetValue(obj, appointment.EndTime);
+                            this.endTimeProperty.SetValue(obj, appointment.EndTime);
                         }
-                        if (this.textField != null && !this.textField.IsReadOnly)
+                        if (this.textProperty != null && !this.textProperty.IsReadOnly)
                         {
-                            this.textField.SetValue(obj, appointment.Text);
+                            this.textProperty.SetValue(obj, appointment.Text);
                         }
-                        if (this.descriptionField != null && !this.descriptionField.IsReadOnly)
+                        if (this.descriptionProperty != null && !this.descriptionProperty.IsReadOnly)
                         {
-                            this.descriptionField.SetValue(obj, appointment.Description);
+                            this.descriptionProperty.SetValue(obj, appointment.Description);
                         }
 
-                        if (this.ownerField != null && !this.ownerField.IsReadOnly)
+                        if (this.ownerProperty != null && !this.ownerProperty.IsReadOnly)
                         {
                             object owner = appointment.Owner;
                             // A null owner is never written, so the row keeps whatever owner value
                             // it already had.
                             if (owner != null)
                             {
-                                this.ownerField.SetValue(obj, owner);
+                                this.ownerProperty.SetValue(obj, owner);
                             }
                         }
-                        if (this.recurrenceField != null && !this.recurrenceField.IsReadOnly)
+                        if (this.recurrenceInfoProperty != null && !this.recurrenceInfoProperty.IsReadOnly)
                         {
-                            this.recurrenceField.SetValue(obj, appointment.RecurrencePatternInfo);
+                            this.recurrenceInfoProperty.SetValue(obj, appointment.RecurrencePatternInfo);
                         }
-                        if (this.settingsField != null && !this.settingsField.IsReadOnly)
+                        if (this.settingsProperty != null && !this.settingsProperty.IsReadOnly)
                         {
-                            this.settingsField.SetValue(obj, appointment.SettingsInfo);
+                            this.settingsProperty.SetValue(obj, appointment.SettingsInfo);
                         }
                         // Extra field values are copied only for unbound fields that opt into
                         // copying. They are then cleared because the row now holds them.
@@ -1363,8 +1363,8 @@ namespace Janus.Windows.Schedule
                 if (!appointment.IsEditing() && obj is IEditableObject) {
                     ((IEditableObject)obj).BeginEdit();
                 }
-                if (this.recurrenceField != null && !this.recurrenceField.IsReadOnly) {
-                    this.recurrenceField.SetValue(obj, appointment.RecurrencePatternInfo);
+                if (this.recurrenceInfoProperty != null && !this.recurrenceInfoProperty.IsReadOnly) {
+                    this.recurrenceInfoProperty.SetValue(obj, appointment.RecurrencePatternInfo);
                 }
                 if (!appointment.IsEditing() && obj is IEditableObject) {
                     ((IEditableObject)obj).EndEdit();
@@ -1410,8 +1410,8 @@ namespace Janus.Windows.Schedule
                 if (!appointment.IsEditing() && obj is IEditableObject) {
                     ((IEditableObject)obj).BeginEdit();
                 }
-                if (this.settingsField != null && !this.settingsField.IsReadOnly) {
-                    this.settingsField.SetValue(obj, appointment.SettingsInfo);
+                if (this.settingsProperty != null && !this.settingsProperty.IsReadOnly) {
+                    this.settingsProperty.SetValue(obj, appointment.SettingsInfo);
                 }
                 if (!appointment.IsEditing() && obj is IEditableObject) {
                     ((IEditableObject)obj).EndEdit();

@@ -28,9 +28,9 @@ namespace Janus.Windows.Schedule
 			this.alphaBlendMode = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AlphaBlendMode", typeof(bool), true);
 			this.addNewMode = (AddNewMode)JanusLayoutReader.GetPropertyValue(layoutReader, "AddNewMode", typeof(AddNewMode), AddNewMode.Automatic);	
 			this.allowAppointmentAutoSize = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentAutoSize", typeof(bool), true);	
-			this.allowAppointmentEdit = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentEdit", typeof(bool), true);
+			this.allowEdit = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentEdit", typeof(bool), true);
 			this.allowAppointmentDrag = (AllowAppointmentDrag)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentDrag", typeof(AllowAppointmentDrag), AllowAppointmentDrag.All);	
-			this.allowAppointmentDelete = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentDelete", typeof(bool), true);
+			this.allowDelete = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "AllowAppointmentDelete", typeof(bool), true);
 			this.animated = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "Animated", typeof(bool), false);
 			this.applyCurrentThemeOnAppointmentsCheckboxes = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "ApplyCurrentThemeOnAppointmentCheckboxes", typeof(bool), true);
 			this.currentWeek = (int)JanusLayoutReader.GetPropertyValue(layoutReader, "CurrentWeek", typeof(int), -1);
@@ -57,10 +57,10 @@ namespace Janus.Windows.Schedule
 			this.HighlightCurrentTime = (TriState)JanusLayoutReader.GetPropertyValue(layoutReader, "HighlightCurrentTime", typeof(TriState), TriState.Empty);
 			this.highlightWorkTime = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "HighlightWorkTime", typeof(bool), false);
 			this.currentPanel = (int)JanusLayoutReader.GetPropertyValue(layoutReader, "CurrentPanel", typeof(int), -1);				
-			this.workingDays = ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Tuesday | ScheduleDayOfWeek.Wednesday | ScheduleDayOfWeek.Thursday | ScheduleDayOfWeek.Friday;			
+			this.workWeek = ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Tuesday | ScheduleDayOfWeek.Wednesday | ScheduleDayOfWeek.Thursday | ScheduleDayOfWeek.Friday;			
 			// The Monday to Friday mask built just above is the fallback. SaveToWriter compares
 			// against the same mask, so both must change together.
-			this.workingDays = (ScheduleDayOfWeek)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkingDays", typeof(ScheduleDayOfWeek), workingDays);
+			this.workWeek = (ScheduleDayOfWeek)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkingDays", typeof(ScheduleDayOfWeek), workWeek);
 			this.MultiOwner = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "MultiOwner", typeof(bool), false);
 			this.timeHintOnAppointments = (TimeHintOnAppointments)JanusLayoutReader.GetPropertyValue(layoutReader, "TimeHintOnAppointments", typeof(TimeHintOnAppointments), TimeHintOnAppointments.Automatic);
 			this.FirstVisibleTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(layoutReader, "FirstVisibleTime", typeof(TimeSpan), new TimeSpan(8, 0, 0));
@@ -81,9 +81,9 @@ namespace Janus.Windows.Schedule
 			if(this.addNewMode != AddNewMode.Automatic) layoutWriter.AddValue("AddNewMode",  this.AddNewMode);
 			if(this.stringAlignment != StringAlignment.Center) layoutWriter.AddValue("StringAlignment",  this.stringAlignment);
 			if (!this.allowAppointmentAutoSize) layoutWriter.AddValue("AllowAppointmentAutoSize", this.allowAppointmentAutoSize);
-			if (!this.allowAppointmentEdit) layoutWriter.AddValue("AllowAppointmentEdit", this.allowAppointmentEdit);
+			if (!this.allowEdit) layoutWriter.AddValue("AllowAppointmentEdit", this.allowEdit);
 			if (this.allowAppointmentDrag != AllowAppointmentDrag.All) layoutWriter.AddValue("AllowAppointmentDrag", this.allowAppointmentDrag);
-			if (!this.allowAppointmentDelete) layoutWriter.AddValue("AllowAppointmentDelete", this.allowAppointmentDelete);
+			if (!this.allowDelete) layoutWriter.AddValue("AllowAppointmentDelete", this.allowDelete);
 			if (this.animatedGroupName != string.Empty) layoutWriter.AddValue("AnimatedGroupName", this.animatedGroupName);
 			if (this.animated) layoutWriter.AddValue("Animated", this.animated);
 			if (!this.applyCurrentThemeOnAppointmentsCheckboxes) layoutWriter.AddValue("ApplyCurrentThemeOnAppointmentCheckboxes", this.applyCurrentThemeOnAppointmentsCheckboxes);
@@ -110,7 +110,7 @@ namespace Janus.Windows.Schedule
 			if (this.highlightCurrentTime != TriState.Empty) layoutWriter.AddValue("HighlightCurrentTime", this.highlightCurrentTime);
 			// This mask must equal the WorkingDays fallback in LoadLayoutReader.
 			ScheduleDayOfWeek days = ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Tuesday | ScheduleDayOfWeek.Wednesday | ScheduleDayOfWeek.Thursday | ScheduleDayOfWeek.Friday;
-			if (this.workingDays != days) layoutWriter.AddValue("WorkingDays", this.workingDays);
+			if (this.workWeek != days) layoutWriter.AddValue("WorkingDays", this.workWeek);
 			if (this.timeHintOnAppointments != TimeHintOnAppointments.Automatic) layoutWriter.AddValue("TimeHintOnAppointments", this.timeHintOnAppointments);
 			if (ShouldSerializeFirstVisibleTime()) layoutWriter.AddValue("FirstVisibleTime", this.firstVisibleTime);
 			// The visible range defaults to 24 hours and 0 minutes. Each part is written only when
