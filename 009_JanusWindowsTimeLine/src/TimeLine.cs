@@ -115,7 +115,7 @@ namespace Janus.Windows.TimeLine
         private int updateCount;
         private bool needsLayout;
         private int visibleColumns;
-        private double secondsPerPixel;
+        internal int secondsPerPixel;
         private double pixelsPerSecond;
         private DateTime lastDate;
         private bool showTopTier;
