@@ -441,7 +441,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (currentRow.RowType == RowType.Group)
 					{
-						rowProperties = groups[currentRow.Parent.ItemGroup.Level];
+						rowProperties = groups[currentRow.Parent.Node.Level];
 						PaintGroupRow(g, ClientRectangle, rowTop, currentRow, 
 							stringFormat, previousRow, groupRowIsThemed, 
 							visualStyleGroupRow, rowProperties, defaultGroupRowStyle, viewRectangle);

@@ -344,7 +344,7 @@ namespace Janus.Windows.TimeLine
                 {
                     if (visible || gr.GroupRow.Group._index <= lastGroupIndex)
                     {
-                        gr.DisplayedIndex = indexedGroupRows.Count;
+                        gr.NodeIndex = indexedGroupRows.Count;
                         // With ShowLastGroupAsRowHeader, group rows of the deepest level are not
                         // listed themselves and do not change lastGroupIndex's effect on
                         // visibility, which is forced back to true so their contents show.
@@ -377,7 +377,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else if (visible && gr.RowType == RowType.Record)
                 {
-                    gr.DisplayedIndex = indexedGroupRows.Count;
+                    gr.NodeIndex = indexedGroupRows.Count;
                     indexedGroupRows.Add(gr);
                 }
 
@@ -399,13 +399,13 @@ namespace Janus.Windows.TimeLine
             {
                 this.hotRow = (RowInfo)indexedGroupRows[0];
             }
-            else if (this.hotRow.DisplayedIndex > indexedGroupRows.Count - 1)
+            else if (this.hotRow.NodeIndex > indexedGroupRows.Count - 1)
             {
                 this.hotRow = (RowInfo)indexedGroupRows[indexedGroupRows.Count - 1];
             }
 
             // Adjust Scroll
-            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.DisplayedIndex);
+            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.NodeIndex);
 
             // Rows per page is the client height below the top area divided by RowHeight - 1,
             // rounded down, so a partly visible row does not count. Example: height 400, top 40,

@@ -76,7 +76,7 @@ namespace Janus.Windows.TimeLine
                                     }
                                     // The row header sits to the right of the group indent for
                                     // this row's level.
-                                    int left = (int)(this.ClientRectangle.Left + GroupIndent * row.Level);
+                                    int left = (int)(this.ClientRectangle.Left + GroupIndent * row.GroupIndex);
                                     if ((x > left) && (x < left + RowHeaderWidth))
                                     {
                                         return TimeLineArea.RowHeader;
@@ -187,7 +187,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// Walks from the group row one level above the item, so the move stays inside
 					// that group.
-					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
+					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.GroupIndex == item.Level - 1))
 						this.SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
 				}
 				
@@ -243,7 +243,7 @@ namespace Janus.Windows.TimeLine
 			{
 				foreach (RowInfo row in this.visibleRows)
 				{
-					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.Level == item.Level - 1))
+					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.GroupIndex == item.Level - 1))
 						this.SelectNextRow(row, item.StartTime, item.Level, item.Index);
 				}
 			}
@@ -914,7 +914,7 @@ namespace Janus.Windows.TimeLine
 							level = row.GroupRow.Level + 1;
 					}
 					else
-						level = row.Level;
+						level = row.GroupIndex;
 				}
 				foreach (TimeLineItem item in draggedItems)
 				{
@@ -923,7 +923,7 @@ namespace Janus.Windows.TimeLine
 					if (level >= 0)
 					{
 						item.DragGroupLevel = level;
-						item.DragLevelOffset = row.Level - level;
+						item.DragLevelOffset = row.GroupIndex - level;
 					}
 				}
 			}

@@ -1120,7 +1120,7 @@ namespace Janus.Windows.TimeLine
                     {
                         // Each change to Expanded in this method is followed by t, H and
                         // Invalidate in that order. Keep the three calls together.
-                        this.focusedRow.ItemGroup.Expanded = !this.focusedRow.ItemGroup.Expanded;
+                        this.focusedRow.Node.Expanded = !this.focusedRow.Node.Expanded;
 
                         t();
                         H();
@@ -1132,7 +1132,7 @@ namespace Janus.Windows.TimeLine
                     // key: Subtract
                     if (this.focusedRow.RowType == RowType.Group && this.focusedRow.c())
                     {
-                        this.focusedRow.ItemGroup.Expanded = false;
+                        this.focusedRow.Node.Expanded = false;
 
                         t();
                         H();
@@ -1144,7 +1144,7 @@ namespace Janus.Windows.TimeLine
                     // key: Add
                     if (this.focusedRow.RowType == RowType.Group && !this.focusedRow.c())
                     {
-                        this.focusedRow.ItemGroup.Expanded = true;
+                        this.focusedRow.Node.Expanded = true;
 
                         t();
                         H();
@@ -1158,7 +1158,7 @@ namespace Janus.Windows.TimeLine
                     {
                         if (this.focusedRow.c())
                         {
-                            this.focusedRow.ItemGroup.Expanded = false;
+                            this.focusedRow.Node.Expanded = false;
 
                             t();
                             H();
@@ -1202,7 +1202,7 @@ namespace Janus.Windows.TimeLine
                     {
                         if (!this.focusedRow.c())
                         {
-                            this.focusedRow.ItemGroup.Expanded = true;
+                            this.focusedRow.Node.Expanded = true;
                             t();
                             H();
                             Invalidate();
@@ -1211,7 +1211,7 @@ namespace Janus.Windows.TimeLine
                         {
                             // On an expanded group whose ItemGroup.a().a() is null, Right calls b
                             // with firstDate and -1, -1, and focus does not move to another group.
-                            if (this.focusedRow.ItemGroup.a().a() == null)
+                            if (this.focusedRow.Node.a().a() == null)
                             {
                                 this.b(this.focusedRow, this.firstDate,
                                     -1, -1);
