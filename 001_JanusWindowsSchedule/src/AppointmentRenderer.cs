@@ -401,7 +401,7 @@ namespace Janus.Windows.Schedule
 			// copies.
 			if(this.schedule.dragStarted){
 				if(this.schedule.dragType == DragType.Move){
-					if(this.schedule.abc && Control.ModifierKeys == Keys.Control){						
+					if(this.schedule.copyAppointmentWhileDragging && Control.ModifierKeys == Keys.Control){						
 						//Copy
 						e.Effect = DragDropEffects.Copy;
 					}else{
@@ -939,7 +939,7 @@ namespace Janus.Windows.Schedule
 		internal bool HasIcons(int iIndex1, int iIndex2, int iIndex3, int iIndex4)
 		{
 			// When the schedule flag agf is set, the appointment clicked last shows no icons.
-			if(this.schedule.agf)
+			if(this.schedule.editing)
 			{
 				if(this.schedule.y() != null)
 				{
@@ -1001,7 +1001,7 @@ namespace Janus.Windows.Schedule
 			{
 				return true;
 			}
-			TimeSpan span = this.schedule.acg;
+			TimeSpan span = this.schedule.DayStartTime;
 			span = span.Add(new System.TimeSpan(0, ((ScrollableBase)this.schedule).verticalScroll.LargeChange * this.schedule.MinuteInterval, 0));
 			if (this.dayEnd > span)
 			{
@@ -1720,7 +1720,7 @@ namespace Janus.Windows.Schedule
 		{
 			// A tooltip is shown only while hovering with no button pressed and only when the text
 			// was cut off, or when a description exists.
-			if(mouseArgs.Button == MouseButtons.None && textTruncated && !this.schedule.agv)
+			if(mouseArgs.Button == MouseButtons.None && textTruncated && !this.schedule.scrolling)
 			{
 				this.ShowToolTip();
 			}

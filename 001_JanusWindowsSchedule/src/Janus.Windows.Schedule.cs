@@ -183,16 +183,16 @@ namespace Janus.Windows.Schedule
             
 			// When abd is true or abi is false, the add is accepted without raising
 			// AddingAppointment, and agl is left untouched for the next raised add.
-			if(this.dragStarted || !this.abi)
+			if(this.dragStarted || !this.fireAddingEvents)
 			return true;
 			
 			// The arguments capture agl before it is reset, so handlers see the action for this
 			// add.
-			AddAppointmentEventArgs addArgs = new AddAppointmentEventArgs(appointment,this.agl);
+			AddAppointmentEventArgs addArgs = new AddAppointmentEventArgs(appointment,this.addAction);
 
             // agl is reset before the event is raised, so a later add reports AddAction.Code
             // unless agl is set again. This holds even when a handler cancels or throws.
-            this.agl = AddAction.Code;
+            this.addAction = AddAction.Code;
 
 			this.OnAddingAppointment(addArgs);
 			return !addArgs.Cancel;
@@ -448,7 +448,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool CanEditAppointment(ScheduleAppointment ap, string editText)
 		{
-			if(!this.act)
+			if(!this.allowEdit)
 				return false;
 				
 			AppointmentCancelEventArgs canArgs = new AppointmentCancelEventArgs(ap);
@@ -582,7 +582,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool CanRemoveAppointment(ScheduleAppointment appointment)
 		{
-			if(this.dragStarted || !this.abi)
+			if(this.dragStarted || !this.fireAddingEvents)
                 return true;
 
 			if(!appointment.IsRecurring)
@@ -1131,7 +1131,7 @@ namespace Janus.Windows.Schedule
                         
 			// afw and zn are set before the repaint and before AppointmentsLoaded, so handlers
 			// already see them set.
-			afw = true;
+			layoutDirty = true;
 			appointmentsLayoutDirty = true;
             this.Invalidate();
             OnAppointmentsLoaded(EventArgs.Empty);

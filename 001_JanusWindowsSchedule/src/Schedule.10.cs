@@ -256,7 +256,7 @@ namespace Janus.Windows.Schedule
                 this.RaiseRefreshEvent(EventArgs.Empty);
 				
 				this.appointmentsLayoutDirty = true;
-                this.afv = true;
+                this.filterApplied = true;
                 NotifyAppointmentsChanged((ScheduleAppointmentCollection)null, (ScheduleAppointment)null, EditType.None);
 			}
 			// In case of errors clean up and rethrow.
@@ -305,7 +305,7 @@ namespace Janus.Windows.Schedule
 			this.ResolveRecurringExceptions();
 
 			appointmentsLayoutDirty = true;
-			this.afv = true;
+			this.filterApplied = true;
 			Invalidate();	
 		}
 
@@ -339,19 +339,19 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			else if (this.afi != null)
+			else if (this.selectedOwner != null)
 			{
 				if (this.dates.Count > 0)
 				{
 					foreach (DateTime dt in this.dates)
 					{
-						eachOwner = new JNSY(appointments, dt, false, afi);
+						eachOwner = new JNSY(appointments, dt, false, selectedOwner);
 						dayEntries._Add(eachOwner);
 					}
 				}
 				else
 				{
-					eachOwner = new JNSY(appointments, currentDate, false, afi);
+					eachOwner = new JNSY(appointments, currentDate, false, selectedOwner);
 					dayEntries._Add(eachOwner);	
 					return;
 				}
@@ -668,7 +668,7 @@ namespace Janus.Windows.Schedule
 				if (hiddenAppointmentMode != value) 
 				{
 					hiddenAppointmentMode = value;
-					this.afw = true;
+					this.layoutDirty = true;
 					this.Invalidate();
 				}
 			}
@@ -839,7 +839,7 @@ namespace Janus.Windows.Schedule
 					// Weeks is shrunk only when the whole range is shorter than ack weeks,
 					// rounding up. For example, 10 days gives 1 full week plus a remainder, so 2.
 					int days = (int)maxDate.Subtract(minDate).TotalDays;
-					if (days / 7 < ack)
+					if (days / 7 < weeks)
 					{
 						int weeks = days / 7;
 						if (days % 7 != 0)
@@ -911,7 +911,7 @@ namespace Janus.Windows.Schedule
 					this.OnMinDateChanged(EventArgs.Empty);
 
 					int days = (int)maxDate.Subtract(minDate).TotalDays;
-					if (days / 7 < ack)
+					if (days / 7 < weeks)
 					{
 						int weeks = days / 7;
 						if (days % 7 != 0)

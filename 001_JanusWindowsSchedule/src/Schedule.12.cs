@@ -146,7 +146,7 @@ namespace Janus.Windows.Schedule
 			{
 				// Month view shows ack weeks at once, so its visible span is ack * 7 days. Week
 				// view shows 7.
-				dnumber = this.ack * 7;
+				dnumber = this.weeks * 7;
 			}
 
 			DateTime date = this.currentDate.AddDays(iday);
@@ -181,7 +181,7 @@ namespace Janus.Windows.Schedule
 
 				if (this.view == ScheduleView.MonthView)
 				{
-					dnumber = this.ack * 7;
+					dnumber = this.weeks * 7;
 				}
 
 				DateTime date = this.currentDate.AddDays(iday);
@@ -525,7 +525,7 @@ namespace Janus.Windows.Schedule
 				{
 					// The dragged copies in abb are reset to their aiu originals and removed from
 					// zb. The originals go back into aez, and abp is pointed back at its original.
-					if (this.abc)
+					if (this.copyAppointmentWhileDragging)
 					{
 						this.selectedAppointments.a();
 						foreach (ScheduleAppointment sa in this.draggedAppointments)
@@ -550,7 +550,7 @@ namespace Janus.Windows.Schedule
 					}
 					// The drag anchor returns to abf.
 					this.dragDate = this.abf;
-					this.afw = true;
+					this.layoutDirty = true;
 					this.appointmentsLayoutDirty = true;
 					Invalidate();
 				}
@@ -684,7 +684,7 @@ namespace Janus.Windows.Schedule
 								DateTime d = date.AddDays(difd);
 								sa.Move(date, d);
 								this.appointmentsLayoutDirty = true;
-								this.afw = true;
+								this.layoutDirty = true;
 								Invalidate();
 							}
 						}
@@ -735,7 +735,7 @@ namespace Janus.Windows.Schedule
 									DateTime d = date.AddDays(difd);
 									sa.Move(date, d);
 									this.appointmentsLayoutDirty = true;
-									this.afw = true;
+									this.layoutDirty = true;
 									Invalidate();
 								}
 							}
@@ -867,7 +867,7 @@ namespace Janus.Windows.Schedule
 					if (this.CurrentOwner != null)
 						sa.Owner = CurrentOwner.Value;
 					// agl is set before zb.Add so that it is already in place while the add runs.
-					this.agl = AddAction.DoubleClick;
+					this.addAction = AddAction.DoubleClick;
 					this.appointments.Add(sa);
 				}
 				base.OnDoubleClick(e);
@@ -899,7 +899,7 @@ namespace Janus.Windows.Schedule
 			base.OnKeyPress(e);
 			if (e.Handled)
 				return;
-			if (this.AddNewMode == AddNewMode.Automatic && !this.agf)
+			if (this.AddNewMode == AddNewMode.Automatic && !this.editing)
 			{
 				// MinValue means there is no selected range.
 				if (!this.selectionRange.Start.Equals(DateTime.MinValue))
@@ -909,7 +909,7 @@ namespace Janus.Windows.Schedule
 						ScheduleAppointment sa = new ScheduleAppointment(this.selectionRange.Start, this.selectionRange.End);
 						if (CurrentOwner != null)
 							sa.Owner = CurrentOwner.Value;
-						this.agl = AddAction.Typing;
+						this.addAction = AddAction.Typing;
 						this.appointments.Add(sa);
 						// The add may not leave the appointment in zb. The steps below run only
 						// when it did.
@@ -955,8 +955,8 @@ namespace Janus.Windows.Schedule
 			int timerInterval = 50;
 			if (this.view != ScheduleView.DayView)
 			{
-				if (this.agn && this.ag() && (this.acs & AllowAppointmentDrag.OwnerChange) != 0
-					&& this.afu.Contains(positionToCheck))
+				if (this.showOwnersHeader && this.ag() && (this.acs & AllowAppointmentDrag.OwnerChange) != 0
+					&& this.ownerHeaderBounds.Contains(positionToCheck))
 				{
 					isNeedToScroll = true;
 					timerInterval = 500;
@@ -990,7 +990,7 @@ namespace Janus.Windows.Schedule
 								isNeedToScroll = true;
 							}
 						}
-						else if (this.DayColumns > 0 && this.agx < this.dayColumns.Count)
+						else if (this.DayColumns > 0 && this.firstColumn < this.dayColumns.Count)
 						{
 							if (positionToCheck.X - this.rowHeight <= this.dayAreaLeft)
 							{
@@ -1032,7 +1032,7 @@ namespace Janus.Windows.Schedule
 			this.au();
 			this.autoScrollVertical = false;
 			this.autoScrollForward = false;
-			if (this.agv)
+			if (this.scrolling)
 			{
 				if (!this.ownerDropDown.Bounds.Contains(Cursor.Position))
 				{
@@ -1112,26 +1112,26 @@ namespace Janus.Windows.Schedule
 			// Reversible lines are XOR-drawn on screen, so nothing changes unless the spacing
 			// changes. The old lines are erased by invalidating one-pixel strips at the old
 			// spacing before the new lines are drawn.
-			if (differenceWidth != this.agk)
+			if (differenceWidth != this.lastGuideSpacing)
 			{
 				int x = this.dayAreaLeft - 4;
 				int y = this.headerHeight + 2;
 				int width = this.GetClientBottom() - y;
 				System.Drawing.Point StartPoint = System.Drawing.Point.Empty;
 				System.Drawing.Point EndPoint = System.Drawing.Point.Empty;
-				if (this.agk != -1)
+				if (this.lastGuideSpacing != -1)
 				{
 					while (x < this.GetClientRight())
 					{
 						Rectangle aa = new Rectangle(x, y, 1, y + width);
 						base.Invalidate(aa, true);
-						x += this.agk;
+						x += this.lastGuideSpacing;
 					}
 				}
 
-				this.agk = differenceWidth;
+				this.lastGuideSpacing = differenceWidth;
 				x = this.dayAreaLeft - 4;
-				if (this.agk != -1)
+				if (this.lastGuideSpacing != -1)
 				{
 					while (x < this.GetClientRight())
 					{
@@ -1141,9 +1141,9 @@ namespace Janus.Windows.Schedule
 						// No line is drawn at the left edge or within one spacing of the right
 						// edge.
 						if (x > this.dayAreaLeft - 4)
-							if (x <= this.ClientRectangle.Right - this.agk)
+							if (x <= this.ClientRectangle.Right - this.lastGuideSpacing)
 								ControlPaint.DrawReversibleLine(StartPoint, EndPoint, SystemColors.ControlDark);
-						x += this.agk;
+						x += this.lastGuideSpacing;
 					}
 				}
 			}
@@ -1287,7 +1287,7 @@ namespace Janus.Windows.Schedule
 									sa.InitializerDate(tsa, duration, false);
 								}
 							}
-							this.afw = true;
+							this.layoutDirty = true;
 							this.appointmentsLayoutDirty = true;
 							Invalidate();
 						}

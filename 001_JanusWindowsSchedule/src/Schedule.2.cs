@@ -704,7 +704,7 @@ namespace Janus.Windows.Schedule
 					throw new InvalidEnumArgumentException();
 				if (view != value)
 				{
-					acp = true;
+					hourLayoutInvalid = true;
 					if (!CanChangeView())
 						return;
 					#region -> Clear the viewable appointment arrays
@@ -805,17 +805,17 @@ namespace Janus.Windows.Schedule
 					// while zj, which drives the layout, becomes DayView.
 					if (value == ScheduleView.WorkWeek)
 					{
-						this.zi = true;
+						this.datesChanged = true;
 						value = ScheduleView.DayView;
 						this.view = ScheduleView.WorkWeek;
 						this.appointmentsLayoutDirty = true;
-						afv = true;
+						filterApplied = true;
 						view = value;
 						this.UpdateWorkWeek(currentDate);
 					}
 					else
 					{
-						this.zi = false;
+						this.datesChanged = false;
 						this.view = value;
 					}
 					#endregion
@@ -978,9 +978,9 @@ namespace Janus.Windows.Schedule
 				foreach (DayColumn owner in dayColumns)
 				{
 					slotColumns = new ArrayList();
-					zl = new ScheduleAppointment[renderDuration];
+					currentSlots = new ScheduleAppointment[renderDuration];
 
-					slotColumns.Add(zl);
+					slotColumns.Add(currentSlots);
 
 					ArrayList localDisplayArray;
 					// Owner view groups by day and owner. With no CurrentOwner every owner's
@@ -1007,7 +1007,7 @@ namespace Janus.Windows.Schedule
 						// Only appointments starting on or before this column's date are placed.
 						if (a2.StartTime.Date <= owner.Date)
 						{
-							DrawViewableAppointments(zl, a2, owner.Date, owner);
+							DrawViewableAppointments(currentSlots, a2, owner.Date, owner);
 						}
 					}
 					#endregion
@@ -1138,7 +1138,7 @@ namespace Janus.Windows.Schedule
 				if (headerControl != null)
 					headerControl.BringToFront();
 
-				afw = false;
+				layoutDirty = false;
 				#endregion
 			}
 			catch { }

@@ -48,7 +48,7 @@ namespace Janus.Windows.Schedule
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
            	// passes afi.
            	if(!IsResourceAware && CurrentOwner != null)
-           		allDayAppointments = appointments.GetAppointments(range, false, afi);
+           		allDayAppointments = appointments.GetAppointments(range, false, selectedOwner);
            	else
            		allDayAppointments = appointments.GetAppointments(range, false);
            }
@@ -380,7 +380,7 @@ namespace Janus.Windows.Schedule
             // This needs at least one of the seven days to match WorkWeek; the WorkWeek setter
             // rejects None.
             currentDate = dates[0];
-            acp = true;
+            hourLayoutInvalid = true;
             OnDatesChanged(EventArgs.Empty);
         }
                 
@@ -502,7 +502,7 @@ namespace Janus.Windows.Schedule
 	                this.workWeek = value;
 	                // When zi is set, the displayed dates are rebuilt from ze and marked for
 	                // re-arranging.
-	                if(zi)
+	                if(datesChanged)
 	                {
 		                SetDate(currentDate);
 		                appointmentsLayoutDirty = true;
@@ -897,22 +897,22 @@ namespace Janus.Windows.Schedule
                 // Row height is the font height plus 6, raised by 3 more when it is 18 or less.
                 // For example, a height of 12.5 gives 12 + 6 = 18, then 21; a height of 15 gives
                 // 21 with no bump.
-                this.aas = (int)f.GetHeight() + 6;
-                if(this.aas<=18)
-                	this.aas = this.aas + 3;
+                this.ownerItemHeight = (int)f.GetHeight() + 6;
+                if(this.ownerItemHeight<=18)
+                	this.ownerItemHeight = this.ownerItemHeight + 3;
             }
             else
-                this.aas = 21;
+                this.ownerItemHeight = 21;
 
             ImageList il = GetImageList();
             if(il != null)
             {
             	// A row is never shorter than an image plus 5 pixels.
-            	if (this.aas < il.ImageSize.Height + 5)
-                this.aas = il.ImageSize.Height + 5;
+            	if (this.ownerItemHeight < il.ImageSize.Height + 5)
+                this.ownerItemHeight = il.ImageSize.Height + 5;
             }            
             
-            this.rowHeight = this.aas;
+            this.rowHeight = this.ownerItemHeight;
 
             if(this.view == ScheduleView.DayView)
             {
@@ -924,14 +924,14 @@ namespace Janus.Windows.Schedule
                 {
                     if(!this.showAllDayArea)
                     {
-                        this.headerHeight = this.aas;
-                        if(IsResourceAware && agn)
-                        	this.headerHeight += this.aas;                        
+                        this.headerHeight = this.ownerItemHeight;
+                        if(IsResourceAware && showOwnersHeader)
+                        	this.headerHeight += this.ownerItemHeight;                        
                     }
                     else
                     {
                         this.headerHeight = this.rowHeight * 2 + 2;
-                        if(IsResourceAware && agn)
+                        if(IsResourceAware && showOwnersHeader)
                         	this.headerHeight+=this.rowHeight;                        
                     }                    
                 }
@@ -972,9 +972,9 @@ namespace Janus.Windows.Schedule
                         VBar.Value = hour; 
                 }
                 else
-                    aco = hour;
+                    hourScrollPosition = hour;
 
-                if(agx > 0)
+                if(firstColumn > 0)
                 {
                     TimeSlotElement element = null;
                     if(IsResourceAware && owner!=null)
@@ -984,7 +984,7 @@ namespace Janus.Windows.Schedule
 
                     // The control scrolls horizontally only when the element lies outside the agx
                     // columns starting at acq.
-                    if(element != null && (element.Index < firstColumn || element.Index > firstColumn + agx - 1))
+                    if(element != null && (element.Index < firstColumn || element.Index > firstColumn + firstColumn - 1))
                     {                        
                         HBar.Value = element.Index;
                     }
@@ -1010,9 +1010,9 @@ namespace Janus.Windows.Schedule
         public void EnsureVisible(System.DateTime date)
         {
             // With agx above 0, this delegates to the owner overload using afi.
-            if(agx > 0)
+            if(firstColumn > 0)
             {
-                EnsureVisible(date, afi);
+                EnsureVisible(date, selectedOwner);
                 return;
             }            				
             if (!dates.Contains(date.Date))
@@ -1035,7 +1035,7 @@ namespace Janus.Windows.Schedule
                     }
                 }
                 else
-                    aco = hour;
+                    hourScrollPosition = hour;
             }
         }
 
@@ -1123,14 +1123,14 @@ namespace Janus.Windows.Schedule
                 {
                     // abi is false while the appointments are removed from zb and zc, and true
                     // again while they are re-added to zb only.
-                    abi = false;
+                    fireAddingEvents = false;
                     foreach(ScheduleAppointment app in this.draggedAppointments)
                     {
                         appointments.Remove(app);
                         allAppointments.Remove(app);
                     }
                     
-                    abi = true;
+                    fireAddingEvents = true;
                     
                     foreach(ScheduleAppointment app in this.draggedAppointments)
                     {

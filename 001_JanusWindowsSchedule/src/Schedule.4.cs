@@ -99,7 +99,7 @@ namespace Janus.Windows.Schedule
 
             // Turning off UseDefaultCursors is what lets the cursor from SetDefaultCursor show
             // instead of the standard drag cursor.
-            if(acu)
+            if(mouseCaptured)
             {
                 bool onSchedule=Bounds.Contains(PointToClient(Cursor.Position));
 
@@ -221,11 +221,11 @@ namespace Janus.Windows.Schedule
         {
             // abl stops repeated focus notifications from re-running the base handler and
             // repainting.
-            if (!this.abl)
+            if (!this.focusNotified)
             {
                 base.OnGotFocus(e);
                 Invalidate();
-                this.abl = true;
+                this.focusNotified = true;
             }
         }
 
@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule
             {
                 base.OnLostFocus(e);
                 Invalidate();
-                this.abl = false;
+                this.focusNotified = false;
             }
         }
 
@@ -248,7 +248,7 @@ namespace Janus.Windows.Schedule
             if (this.dragStarted && this.dragType == DragType.None)
             {
                 // Copy needs Control alone; Control together with Shift or Alt still gives Move.
-                if (this.abc && ModifierKeys == Keys.Control)
+                if (this.copyAppointmentWhileDragging && ModifierKeys == Keys.Control)
                 {
                     e.Effect = DragDropEffects.Copy;
                 }
@@ -283,7 +283,7 @@ namespace Janus.Windows.Schedule
             {
                 // While agy is set, arrow keys are not input keys and are left to dialog key
                 // processing instead of reaching OnKeyDown.
-                return (!this.agy);
+                return (!this.dialogKeysMode);
             }
             else
                 return base.IsInputKey (keyData);
@@ -443,7 +443,7 @@ namespace Janus.Windows.Schedule
                 // The threshold is acg plus one yy-minute step per vertical scroll position. For
                 // example, acg 08:00, position 4 and yy 30 give 10:00, and a selection ending
                 // after that scrolls down one row.
-                TimeSpan extendedStartTOD = this.acg.Add(new TimeSpan(0, this.verticalScroll.Value * this.minuteInterval, 0));
+                TimeSpan extendedStartTOD = this.DayStartTime.Add(new TimeSpan(0, this.verticalScroll.Value * this.minuteInterval, 0));
                 if (this.selectionRange.End.TimeOfDay > extendedStartTOD)
                 {
                     this.verticalScroll.Value = this.verticalScroll.Value + 1;
@@ -460,13 +460,13 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    if (this.selectionRange.Start.TimeOfDay < this.acg)
+                    if (this.selectionRange.Start.TimeOfDay < this.DayStartTime)
                     {
                         this.verticalScroll.Value = this.verticalScroll.Value - 1;
                     }
                 }
 
-                if (this.agx > 1)
+                if (this.firstColumn > 1)
                 {
                     int offsetIndex = 1;
 
@@ -563,7 +563,7 @@ namespace Janus.Windows.Schedule
                 return;
             
             // Delete needs abq set and agf clear.
-            if (e.KeyData == Keys.Delete && this.allowDelete && !this.agf)
+            if (e.KeyData == Keys.Delete && this.allowDelete && !this.editing)
             {
                 for (int appointmentIndex = 0; appointmentIndex < this.selectedAppointments.Count; appointmentIndex++)
                 {
@@ -583,7 +583,7 @@ namespace Janus.Windows.Schedule
             }
 
             //ignore keys when activeDateTime has not been set. i.e. no appointment has been selected by the user
-            if (this.selectionStart != DateTime.MinValue && !this.agf)
+            if (this.selectionStart != DateTime.MinValue && !this.editing)
             {
                 TimeSpan delta = TimeSpan.Zero;
                 switch (e.KeyData)
@@ -748,7 +748,7 @@ namespace Janus.Windows.Schedule
             }
 
             // Skipped when zf is empty or abm is set.
-            if (this.dates.Count > 0 && !this.abm)
+            if (this.dates.Count > 0 && !this.keyboardNavigating)
             {
                 // If aca's date is not shown, aca moves to the first shown day, but never before
                 // aev. The single-day view keeps aca's time of day and a yy-minute span.
@@ -991,7 +991,7 @@ namespace Janus.Windows.Schedule
 
             if (this.IsGroupingOrganizerMode())
             {
-                selectedDayColumn = this.GetDayColumnEx(appointmentsStartDayTime, this.afi);
+                selectedDayColumn = this.GetDayColumnEx(appointmentsStartDayTime, this.selectedOwner);
 
                 // No column holds the start time, so all columns are scanned instead.
                 if (selectedDayColumn == null)
@@ -1155,7 +1155,7 @@ namespace Janus.Windows.Schedule
                         nextAppointmentRectangle.GetAppointment().Selected = true;
                         // The editor opens only when act is set; selecting and scrolling happen
                         // either way.
-                        if (this.act)
+                        if (this.allowEdit)
                             this.InitializeAppointmentEditing(nextAppointmentRectangle, nextAppointmentRectangle.GetAppointment().Text);
 
                         EnsureVisible(nextAppointmentRectangle.GetAppointment().StartTime);

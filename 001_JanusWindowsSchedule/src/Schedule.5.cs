@@ -18,7 +18,7 @@ namespace Janus.Windows.Schedule
 	{
 		protected override bool ProcessDialogKey(Keys keyData)
 		{
-			if (agy)
+			if (dialogKeysMode)
 			{
 				if (ownerDropDown.a(keyData))
 				{
@@ -27,7 +27,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (keyData == Keys.F4 && ag() && agn && view != ScheduleView.DayView)
+				if (keyData == Keys.F4 && ag() && showOwnersHeader && view != ScheduleView.DayView)
 				{
 					aH();
 					return true;
@@ -159,20 +159,20 @@ namespace Janus.Windows.Schedule
 					}
 					if (keyData == Keys.F2)
 					{
-						if (pressedRenderer != null && !agf)
+						if (pressedRenderer != null && !editing)
 						{
 							pressedRenderer.BeginTextEdit();
 						}
 						return true;
 					}
 					// Range extension by keyboard needs ace and a caret date other than MinValue.
-					if (!ace || caretDate == DateTime.MinValue)
+					if (!multiSelect || caretDate == DateTime.MinValue)
 					{
 						return base.ProcessDialogKey(keyData);
 					}
 					// abm stays set while the key is handled. It is cleared before MovePrevious
 					// and MoveNext run, and again after the switch.
-					abm = true;
+					keyboardNavigating = true;
 					switch (keyData)
 					{
 					case Keys.Shift | Keys.Left:
@@ -196,7 +196,7 @@ namespace Janus.Windows.Schedule
 								// view instead of extending the range.
 								if (!dates.Contains(caretDate.AddDays(-1.0).Date))
 								{
-									abm = false;
+									keyboardNavigating = false;
 									MovePrevious();
 									return true;
 								}
@@ -221,7 +221,7 @@ namespace Janus.Windows.Schedule
 							timeSpan = TimeSpan.FromDays(1.0);
 							if (view == ScheduleView.DayView && !dates.Contains(caretDate.AddDays(1.0).Date))
 							{
-								abm = false;
+								keyboardNavigating = false;
 								MoveNext();
 								return true;
 							}
@@ -274,7 +274,7 @@ namespace Janus.Windows.Schedule
 						flag = true;
 						break;
 					}
-					abm = false;
+					keyboardNavigating = false;
 					if (flag)
 					{
 						// a(timeSpan) rejects moves outside aev and aeu. A zero offset, which
@@ -504,7 +504,7 @@ namespace Janus.Windows.Schedule
 			if (appointmentEditor != null)
 			{
 				a((Control)appointmentEditor, true);
-				agf = false;
+				editing = false;
 				appointmentEditor.Dispose();
 				appointmentEditor = null;
 				if (appointment == editedAppointment)
@@ -545,7 +545,7 @@ namespace Janus.Windows.Schedule
 				{
 					Controls.Add(appointmentEditor);
 				}
-				agf = true;
+				editing = true;
 				pressedRenderer = item;
 				// The Graphics object is disposed even if item.a throws.
 				System.Drawing.Graphics val = CreateGraphics();
@@ -611,17 +611,17 @@ namespace Janus.Windows.Schedule
 		{
 			if (appointmentEditor != editor)
 			{
-				if (editor == null && !abr)
+				if (editor == null && !keepEditor)
 				{
 					return;
 				}
 				if (appointmentEditor != null)
 				{
-					abr = false;
+					keepEditor = false;
 					a((Control)appointmentEditor, true);
 					appointmentEditor.solteza_Appointment.Text = appointmentEditor.solteza_vTextbox.Text;
 					y(appointmentEditor.solteza_Appointment);
-					agf = false;
+					editing = false;
 					editedAppointment = null;
 					if (appointmentEditor != null)
 					{
@@ -630,10 +630,10 @@ namespace Janus.Windows.Schedule
 					}
 					Invalidate(true);
 				}
-				abr = true;
+				keepEditor = true;
 				if (editor == null)
 				{
-					agf = false;
+					editing = false;
 				}
 				appointmentEditor = editor;
 				if (appointmentEditor != null)
@@ -648,7 +648,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void z()
 		{
-			if (agf && appointmentEditor != null)
+			if (editing && appointmentEditor != null)
 			{
 				ScheduleAppointment sf = appointmentEditor.solteza_Appointment;
 				if (x())
@@ -664,7 +664,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (Control.ModifierKeys == Keys.Control)
 				{
-					if (!ace)
+					if (!multiSelect)
 					{
 						selectedAppointments.a();
 					}
@@ -677,7 +677,7 @@ namespace Janus.Windows.Schedule
 				}
 				else if (Control.ModifierKeys == Keys.Shift)
 				{
-					if (currentAppointment == null || !ace)
+					if (currentAppointment == null || !multiSelect)
 					{
 						selectedAppointments.a();
 						currentAppointment = appointment;
@@ -780,7 +780,7 @@ namespace Janus.Windows.Schedule
 					{
 						return aci.a().TimeOfDay;
 					}
-					return abv;
+					return firstVisibleTime;
 				}
 				return TimeSpan.Zero;
 			}
@@ -788,19 +788,19 @@ namespace Janus.Windows.Schedule
 			{
 				// The value is clamped only when it differs from abv. An equal value still resets
 				// aci and aco and calls an().
-				if (abv != value)
+				if (firstVisibleTime != value)
 				{
 					value = b(value);
-					abv = value;
+					firstVisibleTime = value;
 					aci = null;
-					aco = -1;
+					hourScrollPosition = -1;
 					an();
 				}
 				else
 				{
-					abv = value;
+					firstVisibleTime = value;
 					aci = null;
-					aco = -1;
+					hourScrollPosition = -1;
 					an();
 				}
 			}
@@ -917,7 +917,7 @@ namespace Janus.Windows.Schedule
 		private bool d(int x, int y)
 		{
 			Size dragSize = SystemInformation.DragSize;
-			System.Drawing.Rectangle rectangle = new System.Drawing.Rectangle(acb.X - dragSize.Width, acb.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
+			System.Drawing.Rectangle rectangle = new System.Drawing.Rectangle(mouseDownPoint.X - dragSize.Width, mouseDownPoint.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
 			if (!rectangle.Contains(x, y))
 			{
 				return true;
@@ -935,9 +935,9 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (abw != null)
+				if (previousCursor != null)
 				{
-					return abw;
+					return previousCursor;
 				}
 				return base.Cursor;
 			}
@@ -949,7 +949,7 @@ namespace Janus.Windows.Schedule
 
 		internal void a(Cursor cursor)
 		{
-			abw = cursor;
+			previousCursor = cursor;
 		}
 
 		protected override void OnMouseUp(MouseEventArgs e)
@@ -988,28 +988,28 @@ namespace Janus.Windows.Schedule
 
 		internal DateTime B()
 		{
-			return abx;
+			return hotDate;
 		}
 
 		internal void d(DateTime date)
 		{
-			abx = date;
+			hotDate = date;
 		}
 
 		internal ScheduleAppointment C()
 		{
-			return aby;
+			return hotAppointment;
 		}
 
 		internal void d(ScheduleAppointment appointment)
 		{
-			if (aby != appointment)
+			if (hotAppointment != appointment)
 			{
 				if (D() != null)
 				{
 					D().OnMouseLeave(EventArgs.Empty);
 				}
-				aby = appointment;
+				hotAppointment = appointment;
 			}
 		}
 
@@ -1019,17 +1019,17 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal AppointmentRenderer D()
 		{
-			if (aby == null)
+			if (hotAppointment == null)
 			{
 				return null;
 			}
 			AppointmentRenderer jNSS = null;
 			foreach (AppointmentRenderer item in dayItems)
 			{
-				if (item.Appointment.Equals(aby))
+				if (item.Appointment.Equals(hotAppointment))
 				{
 					jNSS = item;
-					if (item.date.Date == abx)
+					if (item.date.Date == hotDate)
 					{
 						return item;
 					}
@@ -1039,10 +1039,10 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (AppointmentRenderer item2 in monthItems)
 				{
-					if (item2.Appointment.Equals(aby))
+					if (item2.Appointment.Equals(hotAppointment))
 					{
 						jNSS = item2;
-						if (item2.date.Date == abx)
+						if (item2.date.Date == hotDate)
 						{
 							return item2;
 						}
@@ -1096,28 +1096,28 @@ namespace Janus.Windows.Schedule
 				return;
 			}
 			System.Drawing.Point point = new System.Drawing.Point(e.X, e.Y);
-			if (e.Button == MouseButtons.Left && acb != System.Drawing.Point.Empty && acu && selectedAppointments.Count == 0)
+			if (e.Button == MouseButtons.Left && mouseDownPoint != System.Drawing.Point.Empty && mouseCaptured && selectedAppointments.Count == 0)
 			{
 				System.Drawing.Point position = Cursor.Position;
 				if (d(position.X, position.Y))
 				{
-					acu = true;
+					mouseCaptured = true;
 					bool allowDrop = AllowDrop;
 					JNSAD.a(this, true);
 					autoScrollAnchor = System.Drawing.Point.Empty;
 					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
 					// restored after it.
 					DoDragDrop(DayColumns, DragDropEffects.Scroll | DragDropEffects.Copy | DragDropEffects.Move);
-					if (agk != -1)
+					if (lastGuideSpacing != -1)
 					{
 						// DayColumns comes from integer division, so the result is truncated. For
 						// example, (500 - (54 - 4)) / 90 gives 5.
-						DayColumns = (i() - (dayAreaLeft - 4)) / agk;
+						DayColumns = (i() - (dayAreaLeft - 4)) / lastGuideSpacing;
 					}
 					JNSAD.a(this, allowDrop);
 					Invalidate(true);
-					acu = false;
-					acb = System.Drawing.Point.Empty;
+					mouseCaptured = false;
+					mouseDownPoint = System.Drawing.Point.Empty;
 				}
 			}
 			else
@@ -1134,23 +1134,23 @@ namespace Janus.Windows.Schedule
 							empty = new System.Drawing.Rectangle(item3.rz.X - 5, headerHeight, 5, item3.rz.Height);
 							if (empty.Contains(e.X, e.Y))
 							{
-								acu = true;
+								mouseCaptured = true;
 								a(Cursors.VSplit);
 								return;
 							}
 						}
 					}
 				}
-				acu = false;
+				mouseCaptured = false;
 				a((Cursor)null);
 				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
 				{
 					JNSAJ header = this.e(point.X, point.Y);
 					a(header);
 				}
-				if (e.Button == MouseButtons.Left && ace && selectionStart > DateTime.MinValue && !acd)
+				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !acd)
 				{
-					if (!agf && agd)
+					if (!editing && agd)
 					{
 						DateTime dateTime = DateTime.MinValue;
 						if (view == ScheduleView.DayView)
@@ -1241,7 +1241,7 @@ namespace Janus.Windows.Schedule
 				return;
 			}
 			base.a(delta);
-			if (!agv)
+			if (!scrolling)
 			{
 				if (view == ScheduleView.DayView)
 				{
@@ -1283,14 +1283,14 @@ namespace Janus.Windows.Schedule
 
 		private void a(System.Drawing.Rectangle bounds, bool activate)
 		{
-			agy = true;
+			dialogKeysMode = true;
 			ownerDropDown.a(CurrentOwner);
 			// When the list would be taller than Height minus afu.Height, it is cut to whole rows
 			// of aar and then gets 2 * gv added. For example, 300 - 40 = 260, 260 - 260 % 18 =
 			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for agw.b.
-			if (bounds.Height > Height - afu.Height)
+			if (bounds.Height > Height - ownerHeaderBounds.Height)
 			{
-				bounds.Height = Height - afu.Height;
+				bounds.Height = Height - ownerHeaderBounds.Height;
 				bounds.Height -= bounds.Height % rowHeight;
 				bounds.Height += gv * 2;
 				((ScrollableBase)ownerDropDown).a(true);
@@ -1334,7 +1334,7 @@ namespace Janus.Windows.Schedule
 		{
 			// If no item exists after EnsureVisible, the current view's layout is rebuilt and the
 			// lookup is repeated.
-			if (act && appointments.Contains(appointment))
+			if (allowEdit && appointments.Contains(appointment))
 			{
 				z();
 				currentAppointment = appointment;

@@ -43,7 +43,7 @@ namespace Janus.Windows.Schedule
                     // acw gates UpdateBindingItem in both change handlers. Clearing it stops the
                     // change notifications raised by the writes below from reading the item back
                     // into this appointment. It is set again at the end.
-                    acw = false;
+                    handleListChange = false;
 
                     object view;
 
@@ -124,7 +124,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 // This runs even when adk is null, so acw is always true once this branch ends.
-                acw = true;
+                handleListChange = true;
             }
         }
         /// <summary>
@@ -277,7 +277,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 appointmentsLayoutDirty = true;
-                afw = true;
+                layoutDirty = true;
 
                 Invalidate();
             }
@@ -298,7 +298,7 @@ namespace Janus.Windows.Schedule
                 // The appointment is removed from both zb and zc.
                 appointments.Detach(deleteAppointment);
                 allAppointments.Detach(deleteAppointment);
-                afw = true;
+                layoutDirty = true;
 
                 Invalidate();
             }
@@ -336,7 +336,7 @@ namespace Janus.Windows.Schedule
                 if (DoesListSupportChangeNotification())
                     return;
 
-                if (acw)
+                if (handleListChange)
                     UpdateBindingItem(ev.Index);
             }
             else
@@ -345,7 +345,7 @@ namespace Janus.Windows.Schedule
                 {
                     // With a notifying list, a rebuild happens here only when the list differs
                     // from acy. A reset of the same list arrives through _ListChanged as Reset.
-                    if (ListManager.List != acy)
+                    if (ListManager.List != dataList)
                     {
                         appointments.DetachAll();
                         allAppointments.DetachAll();
@@ -388,7 +388,7 @@ namespace Janus.Windows.Schedule
                     break;
 
                 case ListChangedType.ItemAdded:
-                    if (acx)
+                    if (bindingListChanged)
                     {
                         object addedItem = listManager.List[ev.NewIndex];
                         // A DataRowView still marked IsNew is an uncommitted new row and is not
@@ -405,7 +405,7 @@ namespace Janus.Windows.Schedule
                     break;
 
                 case ListChangedType.ItemChanged:
-                    if (acw)
+                    if (handleListChange)
                         UpdateBindingItem(ev.NewIndex);
                     break;
 
@@ -545,22 +545,22 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                if (aea == null)
+                if (autoTable == null)
                 {
                     force = true;
                     V();
                 }
-                if (aea != null)
+                if (autoTable != null)
                 {
                     if (BindingContext != null)
                     {
                         if (force)
-                            a((CurrencyManager)BindingContext[aea]);
+                            a((CurrencyManager)BindingContext[autoTable]);
                     }
                     else
                     {
                         BindingContext context = new BindingContext();
-                        a((CurrencyManager)context[aea]);
+                        a((CurrencyManager)context[autoTable]);
                     }
                 }
             }

@@ -121,7 +121,7 @@ namespace Janus.Windows.Schedule
                     this.DrawSchedule(null);
                     // The text edit starts only when act is true and the appointment has a row
                     // bar.
-                    if (act && currentAppointment != null)
+                    if (allowEdit && currentAppointment != null)
                     {
                         ScheduleRowBar row = GetRowBarByAppointment(currentAppointment);
                         if (row != null)
@@ -152,11 +152,11 @@ namespace Janus.Windows.Schedule
                     listManager = value;
                     if (listManager != null)
                     {
-                        acy = ListManager.List;
+                        dataList = ListManager.List;
                     }
                     else
                     {
-                        acy = null;
+                        dataList = null;
                     }
 
                     // Appointments are reloaded before the change handlers are attached, so list
@@ -870,7 +870,7 @@ namespace Janus.Windows.Schedule
 		{
 			// This takes effect only while AutoMapFields is on and the internal table exists;
 			// otherwise the table is left unchanged.
-			if (this.AutoMapFields && aea != null)
+			if (this.AutoMapFields && autoTable != null)
 			{
 				switch (action)
 				{
@@ -879,11 +879,11 @@ namespace Janus.Windows.Schedule
 					case FieldEditType.Add:
 						// ADO.NET throws DuplicateNameException if a column with this name already
 						// exists.
-						this.aea.Columns.Add(field.DataMember, field.Type);
+						this.autoTable.Columns.Add(field.DataMember, field.Type);
 						break;
 					case FieldEditType.Remove:
 						// ADO.NET throws ArgumentException if no column has this name.
-						this.aea.Columns.Remove(field.DataMember);
+						this.autoTable.Columns.Remove(field.DataMember);
 						break;
 					case FieldEditType.Clear:
 						// Clear rebuilds the whole table from adc, which releases the current one
@@ -1065,30 +1065,30 @@ namespace Janus.Windows.Schedule
 
 		internal void CreateAutoTable()
 		{
-			if (aea != null)
+			if (autoTable != null)
 			{
                 // The old table is released first. That also sets ListManager to null, which
                 // detaches the handlers from the old list before the new table exists.
                 ReleaseDataSource();
 			}
 
-			aea = new DataTable("Appointments");
+			autoTable = new DataTable("Appointments");
 
 			// The seven fixed columns use the names returned by the *MemberField properties while
 			// adz is true.
-			aea.Columns.Add("$_ScheduleStartTime_$", typeof(DateTime));
-			aea.Columns.Add("$_ScheduleEndTime_$", typeof(DateTime));
-			aea.Columns.Add("$_ScheduleText_$", typeof(string ));
-			aea.Columns.Add("$_ScheduleDescription_$", typeof(string ));
-			aea.Columns.Add("$_ScheduleOwner_$", typeof(object));
-			aea.Columns.Add("$_ScheduleRecurrenceInfo_$", typeof(string ));
-			aea.Columns.Add("$_ScheduleSettings_$", typeof(string ));
+			autoTable.Columns.Add("$_ScheduleStartTime_$", typeof(DateTime));
+			autoTable.Columns.Add("$_ScheduleEndTime_$", typeof(DateTime));
+			autoTable.Columns.Add("$_ScheduleText_$", typeof(string ));
+			autoTable.Columns.Add("$_ScheduleDescription_$", typeof(string ));
+			autoTable.Columns.Add("$_ScheduleOwner_$", typeof(object));
+			autoTable.Columns.Add("$_ScheduleRecurrenceInfo_$", typeof(string ));
+			autoTable.Columns.Add("$_ScheduleSettings_$", typeof(string ));
 
 			// One column is added per entry of adc. A DataMember that repeats another column name,
 			// including a fixed name, makes Columns.Add throw DuplicateNameException.
 			foreach (ScheduleField col in fields)
 			{
-				aea.Columns.Add(new DataColumn(col.DataMember, col.Type));
+				autoTable.Columns.Add(new DataColumn(col.DataMember, col.Type));
 			}
 
 			this.SetCurrencyManager(null, new BindingMemberInfo(""), true);
@@ -1096,13 +1096,13 @@ namespace Janus.Windows.Schedule
 
 		private void ReleaseDataSource()
 		{
-			if (aea != null)
+			if (autoTable != null)
 			{
 				// Setting ListManager to null afterwards detaches the handlers and reloads with no
 				// list. A source that was not built by CreateAutoTable is left alone, because aea
 				// is null then.
-				aea.Dispose();
-				this.aea = null;
+				autoTable.Dispose();
+				this.autoTable = null;
 				this.ListManager = null;
 			}
 		}

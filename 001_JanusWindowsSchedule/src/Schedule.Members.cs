@@ -231,6 +231,12 @@ namespace Janus.Windows.Schedule
 			this.Invalidate();
 		}
 
+		/// <summary>The time of day the day view starts at.</summary>
+		internal TimeSpan DayStartTime
+		{
+			get { return TimeSpan.FromHours(this.dayStartHour); }
+		}
+
 		/// <summary>The right edge of the area the Schedule draws in.</summary>
 		internal int GetClientRight()
 		{

@@ -131,6 +131,16 @@ namespace Janus.Windows.Schedule
 		private int currentWeek = -1;
 		private StringAlignment stringAlignment = StringAlignment.Center;
 		private ScheduleDayOfWeek weekStart = ScheduleDayOfWeek.Sunday;
+		private DataTable autoTable;
+		private int lastGuideSpacing = -1;
+		private ScheduleAppointment hotAppointment;
+		private DateTime hotDate;
+		private bool fireAddingEvents = true;
+		private TimeSpan firstVisibleTime;
+		private ScheduleAppointment[] currentSlots;
+		private bool focusNotified;
+		private bool dialogKeysMode;
+		private bool keepEditor;
 		private Timer currentTimeTimer;
 		private bool initializing;
 		private bool useDefaultMenu;

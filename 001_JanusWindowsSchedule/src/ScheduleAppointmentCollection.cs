@@ -1012,7 +1012,7 @@ namespace Janus.Windows.Schedule
 					{
 						((System.ComponentModel.IEditableObject)appointment.DataRow).EndEdit();
 					}
-					appointment.schedule.acx = true;
+					appointment.schedule.bindingListChanged = true;
 					appointment.GetStartTimeOfDay(false);
 					appointment.schedule = null;
 					appointment.dataRow = null;
@@ -1050,7 +1050,7 @@ namespace Janus.Windows.Schedule
 				{
 					((System.ComponentModel.IEditableObject)appointment.DataRow).CancelEdit();
 				}
-				appointment.schedule.acx = true;
+				appointment.schedule.bindingListChanged = true;
 				appointment.GetStartTimeOfDay(false);
 				appointment.schedule = null;
 				appointment.dataRow = null;

@@ -357,29 +357,29 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		void ReadImageList(JanusLayoutReader reader)
 		{
-			if (this.afp != null)
+			if (this.internalImageList != null)
 			{
-				this.afp = null;
+				this.internalImageList = null;
 			}
-			this.afp = new ImageList();
+			this.internalImageList = new ImageList();
 			// ColorDepth and ImageSize are set before ImageStream, because changing either one on
 			// a populated ImageList discards its images.
-			this.afp.ColorDepth = (ColorDepth)JanusLayoutReader.GetPropertyValue(reader, "ImageListColorDepth", typeof(ColorDepth), this.afp.ColorDepth);
-			this.afp.ImageSize = (System.Drawing.Size)JanusLayoutReader.GetPropertyValue(reader, "ImageListSize", typeof(System.Drawing.Size), this.afp.ImageSize);
-			this.afp.ImageStream = (ImageListStreamer)JanusLayoutReader.GetPropertyValue(reader, "ImageListImageStream", typeof(ImageListStreamer), this.afp.ImageStream);
-			this.afp.TransparentColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ImageListTransparentColor", typeof(Color), this.afp.TransparentColor);
+			this.internalImageList.ColorDepth = (ColorDepth)JanusLayoutReader.GetPropertyValue(reader, "ImageListColorDepth", typeof(ColorDepth), this.internalImageList.ColorDepth);
+			this.internalImageList.ImageSize = (System.Drawing.Size)JanusLayoutReader.GetPropertyValue(reader, "ImageListSize", typeof(System.Drawing.Size), this.internalImageList.ImageSize);
+			this.internalImageList.ImageStream = (ImageListStreamer)JanusLayoutReader.GetPropertyValue(reader, "ImageListImageStream", typeof(ImageListStreamer), this.internalImageList.ImageStream);
+			this.internalImageList.TransparentColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ImageListTransparentColor", typeof(Color), this.internalImageList.TransparentColor);
 		}
 
 		void WriteImageList(JanusLayoutWriter writer)
 		{
 			// An empty or absent list writes nothing, and the reader then produces an empty list
 			// with default settings.
-			if (this.afp != null && this.afp.Images.Count > 0)
+			if (this.internalImageList != null && this.internalImageList.Images.Count > 0)
 			{
-				writer.AddValue("ImageListColorDepth", this.afp.ColorDepth);
-				writer.AddValue("ImageListSize", this.afp.ImageSize);
-				writer.AddValue("ImageListImageStream", this.afp.ImageStream);
-				writer.AddValue("ImageListTransparentColor", this.afp.TransparentColor);
+				writer.AddValue("ImageListColorDepth", this.internalImageList.ColorDepth);
+				writer.AddValue("ImageListSize", this.internalImageList.ImageSize);
+				writer.AddValue("ImageListImageStream", this.internalImageList.ImageStream);
+				writer.AddValue("ImageListTransparentColor", this.internalImageList.TransparentColor);
 			}
 		}
 	}

@@ -208,7 +208,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.Schedule != null)
 			{
-				this.Schedule.acp = true;
+				this.Schedule.hourLayoutInvalid = true;
 				this.Schedule.an();
 			}
 		}
@@ -429,7 +429,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.Schedule != null)
 			{
-				this.Schedule.acp = true;			
+				this.Schedule.hourLayoutInvalid = true;			
 				this.Schedule.an();
 			}
 		}
