@@ -972,7 +972,7 @@ namespace Janus.Windows.Schedule
 			// Data bindings are reapplied from acz and ada before the base call raises
 			// BindingContextChanged, so handlers of that event see bindings made against the new
 			// context.
-			this.SetDataBindings(this.dataSource, this.dataMember,false);
+			this.SetDataConnection(this.dataSource, this.dataMember,false);
 			base.OnBindingContextChanged (e);
 		}
 

@@ -231,6 +231,142 @@ namespace Janus.Windows.Schedule
 			this.Invalidate();
 		}
 
+		/// <summary>The selection changed: it is painted again.</summary>
+		internal void InvalidateSelection()
+		{
+			this.Invalidate();
+		}
+
+		/// <summary>The whole Schedule is laid out and painted again.</summary>
+		internal void InvalidateSchedule()
+		{
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>The shown dates changed: they are taken again on the next layout.</summary>
+		internal void InvalidateDates()
+		{
+			this.datesChanged = true;
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>The day view shows a column per owner when there are several owners.</summary>
+		internal bool GroupsByOwner()
+		{
+			return this.multiOwner && this.owners.Count > 0;
+		}
+
+		internal bool IsGroupedByOwner() { return this.GroupsByOwner(); }
+		internal bool IsGroupByMode() { return this.GroupsByOwner(); }
+		internal bool IsGroupingOrganizerMode() { return this.GroupsByOwner(); }
+		internal bool IsResourceAware { get { return this.GroupsByOwner(); } }
+
+		/// <summary>True when a single date is shown.</summary>
+		internal bool DisplayOne
+		{
+			get { return this.dates.Count == 1; }
+		}
+
+		/// <summary>Selects a span of time: the selection range, its start and the caret follow it.</summary>
+		internal void SelectRange(DateRange range)
+		{
+			this.selectionRange = range;
+			this.selectionStart = range.Start;
+			this.caretDate = range.Start;
+			this.OnSelectedDaysChanged(EventArgs.Empty);
+			this.Invalidate();
+		}
+
+		internal void SetDateRange(DateRange range) { this.SelectRange(range); }
+		internal void SetSelectionDateRange(DateTime start, DateTime end) { this.SelectRange(new DateRange(start, end)); }
+
+		/// <summary>The day columns of the view.</summary>
+		internal DayColumnCollection Days
+		{
+			get { return this.dayColumns; }
+		}
+
+		/// <summary>The image list the appointments' image indexes refer to, as ImageSource chooses.</summary>
+		internal ImageList GetImageList()
+		{
+			return this.imageSource == ImageSource.InternalImageList ? this.InternalImageList : this.imageList;
+		}
+
+		/// <summary>The Schedule's own images (reminder, recurrence and the like).</summary>
+		internal Image[] GetBackgroundImageList()
+		{
+			return this.images;
+		}
+
+		/// <summary>True when the area is drawn with the visual styles of the system.</summary>
+		internal bool HasVisualThemes(ThemedArea area)
+		{
+			return (this.ThemedAreas & area) != 0 && JNSAV.a(this.VisualStyle == VisualStyle.Office2003);
+		}
+
+		internal bool IsAreaControlByTheme(ThemedArea area) { return this.HasVisualThemes(area); }
+
+		/// <summary>The width of the time navigator at the left of the day view.</summary>
+		internal int TimeNavigatorAppointmentsWidth
+		{
+			get { return this.dayAreaLeft; }
+		}
+
+		internal Pen GridLinePen
+		{
+			get { return this.GetGridLinePen(); }
+		}
+
+		/// <summary>The day column of a date (and owner), or null when it is not shown.</summary>
+		internal DayColumn GetDayColumn(DateTime date)
+		{
+			foreach (DayColumn column in this.dayColumns)
+				if (column.GetDate().Date == date.Date)
+					return column;
+			return null;
+		}
+
+		internal DayColumn GetDayColumnEx(DateTime date, ScheduleAppointmentOwner owner)
+		{
+			foreach (DayColumn column in this.dayColumns)
+				if (column.GetDate().Date == date.Date && column.GetOwner() == owner)
+					return column;
+			return this.GetDayColumn(date);
+		}
+
+		/// <summary>The visible owners are taken again from the Owners collection.</summary>
+		internal void CheckOwnersVisibility(bool raiseOwnersChanged)
+		{
+			this.RefreshOwners(raiseOwnersChanged);
+		}
+
+		/// <summary>A field the filter refers to went away: the filter is removed.</summary>
+		internal void ResetFilterCondition()
+		{
+			this.FilterCondition = null;
+		}
+
+		/// <summary>The fields are bound to the data source again.</summary>
+		internal void RebindFields()
+		{
+			this.SetDataConnection(this.dataSource, this.dataMember, true);
+		}
+
+		internal string GetStartMember() { return this.StartTimeMember; }
+		internal string GetStartTimeMember() { return this.StartTimeMember; }
+		internal string GetEndMember() { return this.EndTimeMember; }
+		internal string GetEndTimeMember() { return this.EndTimeMember; }
+		internal string GetTextMember() { return this.TextMember; }
+		internal string GetOwnerMember() { return this.OwnerMember; }
+		internal string GetDescriptionMember() { return this.DescriptionMember; }
+
+		/// <summary>Writes a value to the named property of a list item.</summary>
+		internal void SetValue(object item, string member, object value)
+		{
+			if (member != null && member.Length > 0)
+				this.SetDataRowValue(item, member, value);
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{
