@@ -104,6 +104,22 @@ namespace Janus.Windows.TimeLine
 
 		#endregion
 
+		/// <summary>
+		/// The drop-down calendar of a TimeLine (made by its CreateDropDownCalendar): paints
+		/// itself, keeps the auto-scroll timer of its month arrows and the month list it drops.
+		/// </summary>
+		internal Calendar(TimeLine timeLine)
+		{
+			this.timeLine = timeLine;
+			this.InitComponent();
+			base.SetStyle(ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint | ControlStyles.DoubleBuffer | ControlStyles.ResizeRedraw, true);
+			this.autoScrollTimer = new System.Windows.Forms.Timer(this.components);
+			this.autoScrollTimer.Tick += new EventHandler(this.autoScrollTimer_Tick);
+			this.monthDropDown = this.CreateStyle();
+			this.monthDropDown.calendar = this;
+			this.todayText = "Today";
+		}
+
 		#region IJanusXmlLayoutsSupport Members
 
 		string IJanusXmlLayoutsSupport.Identifier

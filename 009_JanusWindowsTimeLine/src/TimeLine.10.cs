@@ -22,6 +22,20 @@ namespace Janus.Windows.TimeLine
 		#endregion
 
 		#region Constructors
+
+		/// <summary>
+		/// Initializes a new instance of the TimeLine control. The licence is validated first
+		/// (LicenseManager.Validate throws when none is granted), then the components, the item,
+		/// layout and style collections, the tiers and the drop-down calendar are made.
+		/// </summary>
+		public TimeLine()
+		{
+			ValidateLicense();
+			InitForm();
+			InitBaseProps();
+			dropDownCalendar = CreateDropDownCalendar();
+		}
+
 		#endregion
 
 		#region Вabstract Properties

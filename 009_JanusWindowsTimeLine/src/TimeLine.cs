@@ -983,7 +983,7 @@ namespace Janus.Windows.TimeLine
         #endregion
 
         /// <summary>
-        /// The UnmanagedCode assert covers only the creation of the TimeLineCalendar. If that
+        /// The UnmanagedCode assert covers only the creation of the Calendar. If that
         /// creation raises SecurityException, a plain Calendar is returned instead.
         /// </summary>
         private Calendar CreateDropDownCalendar()
@@ -1018,7 +1018,7 @@ namespace Janus.Windows.TimeLine
 
         private Calendar CreateTrustedCalendar()
         {
-            return new TimeLineCalendar(this);
+            return new Calendar(this);
         }
 
         TimeLine JNSAA.TimeLine
