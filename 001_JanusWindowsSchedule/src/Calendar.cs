@@ -484,7 +484,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.headerFont == null)
 				{
-					Control c = Janus.Windows.Schedule.Utils.FindControl(this);
+					Control c = JNSAD.azd(this);
 					if (c == null)
 						return Control.DefaultFont;
 					else	
@@ -990,7 +990,7 @@ namespace Janus.Windows.Schedule
                     penBackQuilt = null;
                     return;
                 }
-                rc = Utils.FillRectangle(graphics, this.office2003.GetBrush(), rc);
+                rc = JNSAD.FillRectangle(graphics, this.office2003.GetBrush(), rc);
                 return;
             }
 
@@ -1188,7 +1188,7 @@ namespace Janus.Windows.Schedule
 
 				// The Office2003 look applies only when themes are on and the helper reports it
 				// active. Changing it resizes the whole layout through UseOffice2003.
-				if (this.useThemes && Office2003Helper.IsActive(this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003))
+				if (this.useThemes && JNSAV.a(this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003))
 					this.UseOffice2003 = true;
 				else
 					this.UseOffice2003 = false;

@@ -606,6 +606,13 @@ namespace Janus.Windows.Schedule
             return ((string)text).StartsWith((string)value);
         }
 
+        /// <summary>Fills a rectangle and gives it back, as the border helpers give theirs.</summary>
+        internal static Rectangle FillRectangle(Graphics graphics, Brush brush, Rectangle bounds)
+        {
+            graphics.FillRectangle(brush, bounds);
+            return bounds;
+        }
+
         /// <summary>
         /// Blends two colors using the specified alpha blending.
         /// </summary>

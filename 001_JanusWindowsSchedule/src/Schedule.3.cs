@@ -114,7 +114,7 @@ namespace Janus.Windows.Schedule
                 // Empty is rejected because this value is what Empty resolves to in format styles.
                 if (AlphaMode.Empty == value)
                 {
-                    throw new InvalidOperationException(JanusString.GetString("DefaultAlphaMode_NotEmpty"));
+                    throw new InvalidOperationException(ScheduleStrings.GetString("DefaultAlphaMode_NotEmpty"));
                 }
 
                 if (this.defaultAlphaMode != value)
@@ -233,17 +233,17 @@ namespace Janus.Windows.Schedule
                 {
                     case ImageDrawMode.Tiled:
                         {
-                            ImageDrawer.DrawTiledImage(g, image, clipRectangle, rect1);
+                            JNSAD.a(g, image, rect1, clipRectangle);
                             break;
                         }
                     case ImageDrawMode.Stretched:
                         {
-                            ImageDrawer.DrawStretchImage(g, image, clipRectangle, rect1);
+                            JNSAD.c(g, image, rect1, clipRectangle);
                             break;
                         }
                     case ImageDrawMode.Centered:
                         {
-                            ImageDrawer.DrawCenterImage(g, image, clipRectangle, rect1);
+                            JNSAD.b(g, image, rect1, clipRectangle);
                             break;
                         }
                 }
@@ -446,7 +446,7 @@ namespace Janus.Windows.Schedule
                 // when there is none. Reset sets it back to null.
                 if (this.monthFont == null)
                 {
-                    Control control = ControlUtilities.GetOuterControl(this);
+                    Control control = JNSAD.azd(this);
                     if (control == null)
                     {
                         return DefaultFont;
@@ -566,7 +566,7 @@ namespace Janus.Windows.Schedule
             {
                 if (this.weekFont == null)
                 {
-                    Control control = ControlUtilities.GetOuterControl(this);
+                    Control control = JNSAD.azd(this);
                     if (control == null)
                     {
                         return DefaultFont;
@@ -658,7 +658,7 @@ namespace Janus.Windows.Schedule
             {
                 if (this.dayFont == null)
                 {
-                    Control control = ControlUtilities.GetOuterControl(this);
+                    Control control = JNSAD.azd(this);
                     if (control == null)
                     {
                         return DefaultFont;
@@ -771,9 +771,9 @@ namespace Janus.Windows.Schedule
                 // The start hour is checked against the current end hour first. To move from 8–17
                 // to 18–22, set DayEndHour to 22 before setting DayStartHour to 18.
                 if (value >= this.DayEndHour)
-                    throw new ArgumentException(JanusString.GetString("ValidHourRange"));
+                    throw new ArgumentException(ScheduleStrings.GetString("ValidHourRange"));
                 if (value < 0 || value > 23)
-                    throw new ArgumentException(JanusString.GetString("HourValidRange"));
+                    throw new ArgumentException(ScheduleStrings.GetString("HourValidRange"));
                 if(dayStartHour != value)
                 {
                 	dayStartHour = value;
@@ -798,9 +798,9 @@ namespace Janus.Windows.Schedule
                 // DayEndHour must be 1 to 24 and above DayStartHour. To move the range earlier,
                 // set DayStartHour first.
                 if (value <= DayStartHour)
-                    throw new ArgumentException(JanusString.GetString("ValidHourRange"));
+                    throw new ArgumentException(ScheduleStrings.GetString("ValidHourRange"));
                 if (value < 1 || value > 24)
-                    throw new ArgumentException(JanusString.GetString("HourValidRangeEnd"));
+                    throw new ArgumentException(ScheduleStrings.GetString("HourValidRangeEnd"));
                 if(dayEndHour != value)
                 {
                 	dayEndHour = value;

@@ -30,42 +30,42 @@ namespace Janus.Windows.Schedule
                 case AppointmentChange.EndTime:
                     if (this.endTimeProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.StartTime:
                     if (this.startTimeProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Owner:
                     if (this.ownerProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Text:
                     if (this.textProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.RecurrencePattern:
                     if (this.recurrenceInfoProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;
                 case AppointmentChange.Description:
                     if (this.descriptionProperty != null && this.dataBinding)
                     {
-                        throw new InvalidOperationException(Strings.CdmAppointmentBoundToDataSource);
+                        throw new InvalidOperationException(ScheduleStrings.CdmAppointmentBoundToDataSource);
                     }
                     else
                         return true;

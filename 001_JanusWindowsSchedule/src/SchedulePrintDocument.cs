@@ -1165,7 +1165,7 @@ namespace Janus.Windows.Schedule
 			format.LineAlignment = StringAlignment.Center;
 			format.Trimming = StringTrimming.EllipsisCharacter;
 			if(grayShading == false)
-				PrintPainter.DrawButton(g, Pens.Black, headerPlacement);
+				JNSAD.a(g, Pens.Black, headerPlacement);
 			else
 			{
 				Brush b = headerStyle.GetBackgroundBrush(headerPlacement);
@@ -1337,9 +1337,9 @@ namespace Janus.Windows.Schedule
 				allDayStyle.DisposeResources();
 			}
 			if(grayShading)
-				PrintPainter.DrawButton(g, SystemPens.ControlDark, frame);
+				JNSAD.a(g, SystemPens.ControlDark, frame);
 			else
-				PrintPainter.DrawButton(g, Pens.Black, frame);
+				JNSAD.a(g, Pens.Black, frame);
 		}
 
 		private DayHeader GetDateHeader(DayViewHeaderArea headers, DateTime date)

@@ -24,7 +24,7 @@ namespace Janus.Windows.Schedule.Design
                 {
                     OpenFileDialog openFileDialog = new OpenFileDialog();
 
-                    openFileDialog.Filter = LW.GetString("ImagesFilter", LanguageResource.CommonStrings);
+                    openFileDialog.Filter = ScheduleStrings.GetString("ImagesFilter");
                     DialogResult result = openFileDialog.ShowDialog();
                     if ( result == DialogResult.OK)
                     {
