@@ -322,8 +322,8 @@ namespace Janus.Windows.ButtonBar
 
 			this.ForeColor = SystemColors.ControlText;
 
-			this.blendModeGroup = AlphaMode.Empty;
-			this.blendMode = AlphaMode.Empty;
+			this.fontAlphaMode = AlphaMode.Empty;
+			this.backgroundAlphaMode = AlphaMode.Empty;
 			this.ResetBlendColor();
 			
 			this.style = style;
@@ -388,7 +388,7 @@ namespace Janus.Windows.ButtonBar
 			this.ResetItemsFormatStyle();
 			this.ResetSelectedItemFormatStyle();
 			this.ResetBlendColor();
-			this.alphaBlend = -1;
+			this.alphaTransparency = -1;
 			this.ForeColor = SystemColors.ControlText;
 			this.DragStyle = DragStyle.DropLine;
 
@@ -724,7 +724,7 @@ namespace Janus.Windows.ButtonBar
 				horizontal = true;
 			}
 
-			lastItem = this.GetLastItem(this.currentGroup);
+			lastItem = this.GetLastItem(this.activeGroup);
 
 			if (this.selectedItem == null) 
 			{
@@ -740,13 +740,13 @@ namespace Janus.Windows.ButtonBar
 			// In small-icon view the step is the first visible item's height (vertical) or width
 			// (horizontal), so all items are assumed to be that size. For example, a 20-pixel-high
 			// item adds 20 to every item's Top.
-			if (this.currentGroup.View == ButtonBarView.SmallIcons)
+			if (this.activeGroup.View == ButtonBarView.SmallIcons)
 			{
-				rectangle = firstItem.Rectangle;
+				rectangle = firstItem.Boundaries;
 				height = rectangle.Height;
-				rectangle = firstItem.Rectangle;
+				rectangle = firstItem.Boundaries;
 				width = rectangle.Width;
-				foreach (ButtonBarItem item in this.currentGroup.Items) 
+				foreach (ButtonBarItem item in this.activeGroup.Items) 
 				{
 					if (!horizontal) 
 					{
@@ -769,14 +769,14 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!horizontal) 
 					{
-						rectangle = lastItem.Rectangle;
+						rectangle = lastItem.Boundaries;
 						if (rectangle.Bottom > this.clientArea.Bottom && !this.secondaryHelper.ButtonVisible) 
 						{
 							this.secondaryHelper.ButtonVisible=true;
 						}
 					} else 
 					{
-						rectangle = lastItem.Rectangle;
+						rectangle = lastItem.Boundaries;
 						if (rectangle.Right > this.clientArea.Right && !this.secondaryHelper.ButtonVisible) 
 						{
 							this.secondaryHelper.ButtonVisible=true;
@@ -786,14 +786,14 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				rectangle = firstItem.Rectangle;
+				rectangle = firstItem.Boundaries;
 				height = rectangle.Height;
 				rectangle = firstItem.TextBounds;
 				// In large-icon view one vertical step spans the item's rectangle, its text and a
 				// 10-pixel gap. For example, a 32-pixel rectangle with 13-pixel text gives 32 + 13
 				// + 10 = 55. A horizontal step adds 25 to the width.
 				deltaY = height + rectangle.Height + 10;
-				rectangle = firstItem.Rectangle;
+				rectangle = firstItem.Boundaries;
 				deltaX = rectangle.Width + 25;
 				equal = false;
 				// With FullItem selection the text lies inside the item rectangle, so the step is
@@ -801,24 +801,24 @@ namespace Janus.Windows.ButtonBar
 				if (this.SelectionArea == SelectionArea.FullItem) 
 				{
 					equal = true;
-					rectangle = firstItem.Rectangle;
+					rectangle = firstItem.Boundaries;
 					deltaY = rectangle.Height;
 					deltaX = deltaX - 25;
 				}
 				
-				foreach (ButtonBarItem item in this.currentGroup.Items) 
+				foreach (ButtonBarItem item in this.activeGroup.Items) 
 				{
 					if (!horizontal) 
 					{
 						item.Top = item.Top + deltaY;
 						if (!equal) 
 						{
-							rectangle = item.Rectangle;
+							rectangle = item.Boundaries;
 							item.TextTop = rectangle.Bottom + 2;
 						} 
 						else 
 						{
-							rectangle = item.Rectangle;
+							rectangle = item.Boundaries;
 							// The image sits 5 pixels below the item's top and the text 2 pixels
 							// below the image. This keeps image and text inside the shifted
 							// rectangle.
@@ -837,7 +837,7 @@ namespace Janus.Windows.ButtonBar
 						else 
 						{
 							item.ImageLeft = item.ImageLeft + deltaX;
-							rectangle = item.Rectangle;
+							rectangle = item.Boundaries;
 							item.TextLeft = rectangle.Left;
 						}
 					}
@@ -858,7 +858,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			// In horizontal small-icon view the new first visible item is the one under the area's
 			// top-left corner, offset by one pixel. Otherwise it is the item found by index above.
-			if (!horizontal || this.currentGroup.View == ButtonBarView.LargeIcons) 
+			if (!horizontal || this.activeGroup.View == ButtonBarView.LargeIcons) 
 			{
 				selectedItem = firstItem;
 			} 

@@ -40,9 +40,9 @@ namespace Janus.Windows.ButtonBar
 					foreach( ButtonBarItem item in this.activeGroup.Items )
 					{
 						if( !hori )
-							item.ClientArea_Y = item.ClientArea_Y - this.firstVisibleItem.ClientArea.Height;
+							item.BoundsY = item.BoundsY - this.firstVisibleItem.Boundaries.Height;
 						else
-							item.ClientArea_X = item.ClientArea_X - this.firstVisibleItem.ClientArea.Width;
+							item.BoundsX = item.BoundsX - this.firstVisibleItem.Boundaries.Width;
 					}
 
 					Invalidate( this.clientArea );
@@ -73,12 +73,12 @@ namespace Janus.Windows.ButtonBar
 					// null iterItem counts as inside.
 					if( !hori )
 					{
-						if( iterItem == null || iterItem.ClientArea.Bottom < this.clientArea.Bottom )
+						if( iterItem == null || iterItem.Boundaries.Bottom < this.clientArea.Bottom )
 							this.secondaryHelper.SetMode( false );
 					}
 					else
 					{
-						if( iterItem == null || iterItem.ClientArea.Right < this.clientArea.Right )
+						if( iterItem == null || iterItem.Boundaries.Right < this.clientArea.Right )
 							this.secondaryHelper.SetMode( false );
 					}
 				}
@@ -88,12 +88,12 @@ namespace Janus.Windows.ButtonBar
 					// Vertical step is ClientArea.Height + ButtonArea.Height + 10, e.g. 36 + 20 +
 					// 10 = 66. Horizontal step is ClientArea.Width + 25, the same gap
 					// ArrangeGroupHorizontal leaves between large icons.
-					itemHeight = this.firstVisibleItem.ClientArea.Height;
-					groupsHeight = this.firstVisibleItem.ButtonArea.Height;
+					itemHeight = this.firstVisibleItem.Boundaries.Height;
+					groupsHeight = this.firstVisibleItem.TextBounds.Height;
 
 					groupsHeight = itemHeight + groupsHeight + 10;
 
-					itemHeight = this.firstVisibleItem.ClientArea.Width + 25;
+					itemHeight = this.firstVisibleItem.Boundaries.Width + 25;
 					fullItem = false;
 					// In full-item selection the client area already spans icon and caption, so
 					// one ClientArea is the whole step. Horizontal columns touch with no 25 px
@@ -101,7 +101,7 @@ namespace Janus.Windows.ButtonBar
 					if( this.SelectionArea == SelectionArea.FullItem )
 					{
 						fullItem = true;
-						groupsHeight = this.firstVisibleItem.ClientArea.Height;
+						groupsHeight = this.firstVisibleItem.Boundaries.Height;
 						itemHeight = itemHeight - 25;
 					}
 
@@ -113,24 +113,24 @@ namespace Janus.Windows.ButtonBar
 							// from it with the offsets the arrange methods use: caption 2 below
 							// the client area, or icon 5 below its top and caption 2 below the
 							// icon.
-							item.ClientArea_Y = item.ClientArea_Y - groupsHeight;
+							item.BoundsY = item.BoundsY - groupsHeight;
 							if( !fullItem )
-								item.ButtonArea_Y = item.ClientArea.Bottom + 2;
+								item.TextBoundsY = item.Boundaries.Bottom + 2;
 							else
 							{
-								item.IconArea_Y = item.ClientArea.Y + 5;
-								item.ButtonArea_Y = item.IconArea.Bottom + 2;
+								item.ImageBoundsY = item.Boundaries.Y + 5;
+								item.TextBoundsY = item.ImageBoundaries.Bottom + 2;
 							}
 						}
 						else
 						{
-							item.ClientArea_X = item.ClientArea_X - itemHeight;
+							item.BoundsX = item.BoundsX - itemHeight;
 							if( !fullItem )
-								item.ButtonArea_X = item.ButtonArea_X - itemHeight;
+								item.TextBoundsX = item.TextBoundsX - itemHeight;
 							else
 							{
-								item.ButtonArea_X = item.ClientArea.Left;
-								item.IconArea_X = item.IconArea_X - itemHeight;
+								item.TextBoundsX = item.Boundaries.Left;
+								item.ImageBoundsX = item.ImageBoundsX - itemHeight;
 							}
 						}
 					}
@@ -154,12 +154,12 @@ namespace Janus.Windows.ButtonBar
 					// The caption box is measured here, since it lies past the icon's client area.
 					if( !hori )
 					{
-						if( iterItem.ButtonArea.Bottom < this.clientArea.Bottom )
+						if( iterItem.TextBounds.Bottom < this.clientArea.Bottom )
 							this.secondaryHelper.SetMode( false );
 					}
 					else
 					{
-						if( iterItem.ButtonArea.Right < this.clientArea.Right )
+						if( iterItem.TextBounds.Right < this.clientArea.Right )
 							this.secondaryHelper.SetMode( false );
 					}
 				}
@@ -301,7 +301,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			int height;
 			ButtonBarFormatStyle f1 = innerStyle.GetStyle(group.FormatStyle);
-			if( ( group.itemState & ItemState.Focus ) != 0 )
+			if( ( group.state & ItemState.Focus ) != 0 )
 				f1 = f1.GetStyle(hoverGroupFormatStyle);
 			Font ft1 = f1.GetFont(this.Font);
 			height = (int)ft1.GetHeight( g );
@@ -344,7 +344,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				maxX = this.firstVisibleItem.ClientArea.Left;
+				maxX = this.firstVisibleItem.Boundaries.Left;
 			}
 
 			if( this.firstVisibleItem == null )
@@ -386,15 +386,15 @@ namespace Janus.Windows.ButtonBar
 
 						rect1 = new Rectangle( maxX, currY, size2, maxHeight );
 						rect1.Inflate( 2, 2 );
-						item.ClientArea = rect1;
+						item.Boundaries = rect1;
 						// Caption box is 10 px wider than the client area on each side. Its height
 						// is the wrapped text height + 6.
-						rect2 = new Rectangle( rect1.Left - 10, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.clientArea.Bottom - item.ClientArea.Bottom );
+						rect2 = new Rectangle( rect1.Left - 10, item.Boundaries.Bottom, item.Boundaries.Width + 20, this.clientArea.Bottom - item.Boundaries.Bottom );
 						rect2.Height = (int)g.MeasureString(item.Text, ft1, rect2.Width, sf1 ).Height + 6;
 
-						item.ButtonArea = rect2;
+						item.TextBounds = rect2;
 
-						maxX = maxX + item.ClientArea.Width + 25;
+						maxX = maxX + item.Boundaries.Width + 25;
 					}
 				}
 
@@ -402,7 +402,7 @@ namespace Janus.Windows.ButtonBar
 				// measured and run down to clientArea.Bottom.
 				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxX = this.firstVisibleItem.ButtonArea.Left - 5;
+					maxX = this.firstVisibleItem.TextBounds.Left - 5;
 					for( maxWidth1 = this.firstVisibleItem.Index - 1; maxWidth1 >= 0; maxWidth1-- )
 					{
 						item = group.Items[maxWidth1];
@@ -415,9 +415,9 @@ namespace Janus.Windows.ButtonBar
 
 							Rectangle rect3 = new Rectangle( maxX + 10, currY, size3, maxHeight );
 							rect3.Inflate( 0, 2 );
-							item.ClientArea = rect3;
-							Rectangle rect4 = new Rectangle( maxX, item.ClientArea.Bottom, item.ClientArea.Width + 20, this.clientArea.Bottom - item.ClientArea.Bottom );
-							item.ButtonArea = rect4;
+							item.Boundaries = rect3;
+							Rectangle rect4 = new Rectangle( maxX, item.Boundaries.Bottom, item.Boundaries.Width + 20, this.clientArea.Bottom - item.Boundaries.Bottom );
+							item.TextBounds = rect4;
 
 							maxX = rect3.Left - 15;
 						}
@@ -461,7 +461,7 @@ namespace Janus.Windows.ButtonBar
 							list1.Clear();
 						}
 						if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
-						tempItem.ClientArea = new Rectangle( maxX, currY, currWidth, wid );
+						tempItem.Boundaries = new Rectangle( maxX, currY, currWidth, wid );
 						currY = currY + wid;
 						list1.Add( tempItem );
 
@@ -502,7 +502,7 @@ namespace Janus.Windows.ButtonBar
 							item1.buttonWidth = 0;
 							wid = this.MeasureItemHeight( g, item1, f3 );
 							currY = currY - wid;
-							item1.ClientArea = new Rectangle( maxX, currY, currWidth, wid );
+							item1.Boundaries = new Rectangle( maxX, currY, currWidth, wid );
 							list1.Add( item1 );
                             // The check assumes the next item is as tall as this one. The column
                             // closes once another item of that height would cross clientArea.Top.
@@ -516,8 +516,8 @@ namespace Janus.Windows.ButtonBar
                                     // A closed column is moved left by its own width and up by its
                                     // unused top space, so it starts at clientArea.Top. Columns before firstVisibleItem
                                     // therefore pile up leftward from clientArea.Left.
-                                    iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
-                                    iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(maxX1);
+                                    iter.BoundsX = iter.BoundsX - maxWidth1;
+                                    iter.BoundsY = iter.BoundsY - Math.Abs(maxX1);
                                 }
                                 currY = this.clientArea.Bottom;
                                 maxWidth1 = 0;
@@ -535,8 +535,8 @@ namespace Janus.Windows.ButtonBar
 				foreach( ButtonBarItem iter in list1 )
 				{
 					iter.ButtonWidth = maxWidth1;
-					iter.ClientArea_X = iter.ClientArea_X - maxWidth1;
-					iter.ClientArea_Y = iter.ClientArea_Y - Math.Abs(currY1);
+					iter.BoundsX = iter.BoundsX - maxWidth1;
+					iter.BoundsY = iter.BoundsY - Math.Abs(currY1);
 				}
 				list1.Clear();
 			}
@@ -615,15 +615,15 @@ namespace Janus.Windows.ButtonBar
 						tempRect.Height = (int)g.MeasureString(item1.Text, ft1, tempRect.Width, sf1 ).Height;
 						tempRect.Width = tempRect.Width + 1;
 						tempRect.X = maxX + ( maxWidth - tempRect.Width )/2;
-						item1.ButtonArea = tempRect;
+						item1.TextBounds = tempRect;
 
 						// Client area runs from the item top to 5 px below the caption. Example:
 						// top 0, 32 px icon, caption at 39 and 15 high gives a height of 59.
-						maxHeight = item1.ButtonArea.Bottom + 5 - maxY;
+						maxHeight = item1.TextBounds.Bottom + 5 - maxY;
 
-						item1.ClientArea = new Rectangle( maxX, maxY, maxWidth, maxHeight );
-						item1.IconArea = new Rectangle( cenetedX, maxY + 5, wid, hei );
-						maxY = item1.ClientArea.Bottom;
+						item1.Boundaries = new Rectangle( maxX, maxY, maxWidth, maxHeight );
+						item1.ImageBoundaries = new Rectangle( cenetedX, maxY + 5, wid, hei );
+						maxY = item1.Boundaries.Bottom;
 
 						if( itemStyle != innerStyle )
 							itemStyle.Dispose();
@@ -633,7 +633,7 @@ namespace Janus.Windows.ButtonBar
 
 				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxY = this.firstVisibleItem.ClientArea.Top;
+					maxY = this.firstVisibleItem.Boundaries.Top;
 					for( size4 = this.firstVisibleItem.Index - 1; size4 >= 0; size4-- )
 					{
 						iter = group.Items[size4];
@@ -649,16 +649,16 @@ namespace Janus.Windows.ButtonBar
 							tempVisibleRect.Size = g.MeasureString( iter.Text, font, tempVisibleRect.Width, sf1 ).ToSize();
 							tempVisibleRect.Width = tempVisibleRect.Width + 1;
 							tempVisibleRect.X = maxX + ( maxWidth - tempVisibleRect.Width ) / 2;
-							iter.ButtonArea = tempVisibleRect;
+							iter.TextBounds = tempVisibleRect;
 
 							// Height is caption + icon + 12, i.e. 5 above the icon, 2 between icon
 							// and caption, 5 below. This matches the forward pass, e.g. 32 icon
 							// and 15 caption give 59.
-							maxHeight = iter.ButtonArea.Height + hei + 12;
+							maxHeight = iter.TextBounds.Height + hei + 12;
 							maxY = maxY - maxHeight;
-							iter.ClientArea = new Rectangle( maxX, maxY, maxWidth, maxHeight );
-							iter.IconArea = new Rectangle( cenetedX, maxY + 5, wid, hei );
-							iter.ButtonArea_Y = iter.IconArea.Bottom + 2;
+							iter.Boundaries = new Rectangle( maxX, maxY, maxWidth, maxHeight );
+							iter.ImageBoundaries = new Rectangle( cenetedX, maxY + 5, wid, hei );
+							iter.TextBoundsY = iter.ImageBoundaries.Bottom + 2;
 
 							if( itemStyle != innerStyle )
 								itemStyle.Dispose();
@@ -696,12 +696,12 @@ namespace Janus.Windows.ButtonBar
 
 						tempVisibleRect = new Rectangle( maxX, height + hei + 4, maxWidth, (int)( ft1.GetHeight( g )));
 						tempVisibleRect.Height = (int)g.MeasureString(iter.Text, ft1, tempVisibleRect.Width, sf1 ).Height;
-						iter.ButtonArea = tempVisibleRect;
+						iter.TextBounds = tempVisibleRect;
 
-						iter.ClientArea = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
+						iter.Boundaries = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
 
-						iter.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
-						maxX = iter.ClientArea.Right;
+						iter.ImageBoundaries = new Rectangle( cenetedX, height, wid, hei ); 
+						maxX = iter.Boundaries.Right;
 
 						if( itemStyle != innerStyle )
 							itemStyle.Dispose();
@@ -712,7 +712,7 @@ namespace Janus.Windows.ButtonBar
 
 				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxX = this.firstVisibleItem.ClientArea.Left;
+					maxX = this.firstVisibleItem.Boundaries.Left;
 					for( minX = this.firstVisibleItem.Index - 1; minX >= 0; minX-- )
 					{
 						item1 = group.Items[minX];
@@ -729,11 +729,11 @@ namespace Janus.Windows.ButtonBar
 
 							tempRect = new Rectangle( maxX, height + hei + 4, maxWidth, (int)( tempFont.GetHeight( g )));
 							tempRect.Height = (int)g.MeasureString(item1.Text, tempFont, tempRect.Width, sf1 ).Height;
-							item1.ButtonArea = tempRect;
+							item1.TextBounds = tempRect;
 
-							item1.ClientArea = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
+							item1.Boundaries = new Rectangle( maxX, clientArea.Y, maxWidth, maxHeight );
 
-							item1.IconArea = new Rectangle( cenetedX, height, wid, hei ); 
+							item1.ImageBoundaries = new Rectangle( cenetedX, height, wid, hei ); 
 
 							if( itemStyle != innerStyle )
 								itemStyle.Dispose();
@@ -785,7 +785,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				else
 				{
-					maxX = this.firstVisibleItem.ClientArea.Top;
+					maxX = this.firstVisibleItem.Boundaries.Top;
 				}
 
 				if( this.firstVisibleItem == null )
@@ -816,7 +816,7 @@ namespace Janus.Windows.ButtonBar
 							number.buttonWidth = fnt1;
 							hei = this.MeasureItemHeight( g, number, f4 );
 
-							number.ClientArea = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei );
+							number.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei );
 							
 							maxX = maxX + hei;
 
@@ -831,7 +831,7 @@ namespace Janus.Windows.ButtonBar
 					// Items before firstVisibleItem stack upward from firstVisibleItem's top, one measured height each.
 					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.firstVisibleItem.ClientArea.Top;
+						maxX = this.firstVisibleItem.Boundaries.Top;
 						for( wid = this.firstVisibleItem.Index - 1; wid >= 0; wid-- )
 						{
 							ButtonBarItem size = group.Items[wid];
@@ -847,7 +847,7 @@ namespace Janus.Windows.ButtonBar
 								size.buttonWidth = maxWidth;
 								int hei2 = this.MeasureItemHeight( g, size, f4 );
 								maxX = maxX - hei2;
-								size.ClientArea = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );
+								size.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );
 
 								if( f4 != f2 )
 									f4.Dispose();
@@ -904,19 +904,19 @@ namespace Janus.Windows.ButtonBar
 
 							rect1 = new Rectangle( hei2, maxX, hei, size2 );
 							rect1.Inflate( 2, 2 );
-							tempVisibleItem.ClientArea = rect1;
+							tempVisibleItem.Boundaries = rect1;
 
 							ft1 = f4.GetFont(this.Font);
-							rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
+							rect2 = new Rectangle( 0, tempVisibleItem.Boundaries.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
 							rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
 							rect2.X = this.clientArea.Left + ( this.clientArea.Width - rect2.Width ) / 2;
 							// The caption box starts at ClientArea.Bottom + 5 - 3, which is 2 px
 							// below the icon area. Updationgroups relies on that 2 px when it
 							// re-places ButtonArea_Y.
 							rect2.Inflate( 3, 3 );
-							tempVisibleItem.ButtonArea = rect2;
+							tempVisibleItem.TextBounds = rect2;
 
-							maxX = tempVisibleItem.ButtonArea.Bottom + 10;
+							maxX = tempVisibleItem.TextBounds.Bottom + 10;
 
 							if( f4 != f2 )
 								f4.Dispose();
@@ -926,7 +926,7 @@ namespace Janus.Windows.ButtonBar
 
 					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.firstVisibleItem.ClientArea.Top;
+						maxX = this.firstVisibleItem.Boundaries.Top;
 						for( int size = this.firstVisibleItem.Index - 1; size >= 0; size-- )
 						{
 							tempVisibleItem = group.Items[size];
@@ -941,20 +941,20 @@ namespace Janus.Windows.ButtonBar
 
 								rect1 = new Rectangle( hei2, maxX, hei, size2 );
 								rect1.Inflate( 2, 2 );
-								tempVisibleItem.ClientArea = rect1;
+								tempVisibleItem.Boundaries = rect1;
 
 								ft1 = f4.GetFont(this.Font);
-								rect2 = new Rectangle( 0, tempVisibleItem.ClientArea.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
+								rect2 = new Rectangle( 0, tempVisibleItem.Boundaries.Bottom + 5, this.clientArea.Width, (int)ft1.GetHeight(g) );
 								rect2.Size = g.MeasureString(tempVisibleItem.Text, ft1, rect2.Width, sf1 ).ToSize();
 								rect2.X = this.clientArea.Left + ( this.clientArea.Width - rect2.Width ) / 2;
 								rect2.Inflate( 3, 3 );
-								tempVisibleItem.ButtonArea = rect2;
+								tempVisibleItem.TextBounds = rect2;
 								
 								// Backward step is 10 + caption + client height. The caption is
 								// then placed right at the client area's bottom.
-								maxX = maxX - ( 10 + tempVisibleItem.ButtonArea.Height  + tempVisibleItem.ClientArea.Height );
-								tempVisibleItem.ClientArea_Y = maxX;
-								tempVisibleItem.ButtonArea_Y = tempVisibleItem.ClientArea.Bottom;
+								maxX = maxX - ( 10 + tempVisibleItem.TextBounds.Height  + tempVisibleItem.Boundaries.Height );
+								tempVisibleItem.BoundsY = maxX;
+								tempVisibleItem.TextBoundsY = tempVisibleItem.Boundaries.Bottom;
 
 								if( f4 != f2 )
 									f4.Dispose();
@@ -994,7 +994,7 @@ namespace Janus.Windows.ButtonBar
 					maxWidth = this.MeasureGroupHeight( g, iter, backStyle );
 					posX -= maxWidth;
 					Rectangle rect1 = new Rectangle( posX, curr_y, maxWidth, height );
-					iter.ViewRectangle = rect1;
+					iter.SetHeaderBounds(rect1);
 					// A container control is created on first need and gets its parent only once.
 					// It is hidden here whatever its state.
 					if( iter.Container )
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if( iter.ContainerControl != null )
 						iter.ContainerControl.Visible = false;
-					iter.ViewRectangle = Rectangle.Empty;
+					iter.SetHeaderBounds(Rectangle.Empty);
 				}
 				min--;
 			}
@@ -1039,7 +1039,7 @@ namespace Janus.Windows.ButtonBar
 					height = this.MeasureGroupHeight( g, this.groups[min], backStyle );
 					curr_Bottom -= height;
 					Rectangle rect1 = new Rectangle( this.workArea.Left, curr_Bottom, this.workArea.Width, height );
-					this.groups[min].ViewRectangle = rect1;
+					this.groups[min].SetHeaderBounds(rect1);
 					if( iter.Container )
 					{
 						hasContainerGroups = true;
@@ -1058,7 +1058,7 @@ namespace Janus.Windows.ButtonBar
                 {
 					if( iter.ContainerControl != null )
 						iter.ContainerControl.Visible = false;
-                    this.groups[min].ViewRectangle = Rectangle.Empty;
+                    this.groups[min].SetHeaderBounds(Rectangle.Empty);
                 }
 				min--;
 			}

@@ -50,7 +50,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						groupWidth = this.a(graphics, group, style);
 						Rectangle r = new Rectangle(left, top, groupWidth, height);
-						group.a(r);
+						group.SetHeaderBounds(r);
 
 						if (group.Container)
 						{
@@ -73,7 +73,7 @@ namespace Janus.Windows.ButtonBar
 						// Later groups are then placed by a(graphics, style). When the selected
 						// group is last there is no break, and clientArea is set after the loop from activeGroup's
 						// bounds.
-						if (group.Selected && group.lk != (this.groups.Count - 1))
+						if (group.Selected && group.Index != (this.groups.Count - 1))
 						{
 							clientArea.X = group.Bounds.Right;
 							clientArea.Height = workArea.Height;
@@ -94,7 +94,7 @@ namespace Janus.Windows.ButtonBar
 						{
 							group.ContainerControl.Visible = false;
 						}
-						group.a(Rectangle.Empty);
+						group.SetHeaderBounds(Rectangle.Empty);
 					}
 				}
 			}
@@ -106,7 +106,7 @@ namespace Janus.Windows.ButtonBar
 
 				foreach (ButtonBarGroup group in this.groups)
 				{
-					group.a(Rectangle.Empty);
+					group.SetHeaderBounds(Rectangle.Empty);
 				}
 
 				secondaryHelper.a(style);
@@ -130,7 +130,7 @@ namespace Janus.Windows.ButtonBar
 					secondaryHelper.Size = new Size(arrowWidth, barHeight);
 				}
 
-				if ((activeGroup != null) && (activeGroup.md == true) && (activeGroup.ContainerControl != null))
+				if ((activeGroup != null) && (activeGroup.Container == true) && (activeGroup.ContainerControl != null))
 				{
 					activeGroup.ContainerControl.Bounds = clientArea;
 					activeGroup.ContainerControl.Visible = true;
@@ -187,12 +187,12 @@ namespace Janus.Windows.ButtonBar
 
                     secondaryHelper.Location = new Point(nextGroup.Bounds.Left, workArea.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                    secondaryHelper.a(style.a(groups[activeGroup.lk + 1].FormatStyle));
+                    secondaryHelper.a(style.a(groups[activeGroup.Index + 1].FormatStyle));
                 }
             }
             else
             {
-                if (activeGroup.lk == (this.groups.Count - 1))
+                if (activeGroup.Index == (this.groups.Count - 1))
                 {
                     clientArea.X = activeGroup.Bounds.Right;
                     clientArea.Width = workArea.Width - clientArea.X;
@@ -209,7 +209,7 @@ namespace Janus.Windows.ButtonBar
                 secondaryHelper.a(style);
             }
 
-            if ((activeGroup != null) && (activeGroup.md == true) && (activeGroup.ContainerControl != null))
+            if ((activeGroup != null) && (activeGroup.Container == true) && (activeGroup.ContainerControl != null))
             {
                 activeGroup.ContainerControl.Bounds = clientArea;
                 activeGroup.ContainerControl.Visible = true;
@@ -254,7 +254,7 @@ namespace Janus.Windows.ButtonBar
         /// </summary>
         private ButtonBarGroup p()
         {
-            for (int i = activeGroup.lk + 1; i < groups.Count; i++)
+            for (int i = activeGroup.Index + 1; i < groups.Count; i++)
             {
                 if (groups[i].Visible)
                 {
@@ -273,7 +273,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private ButtonBarGroup q()
 		{
-			for (int i = activeGroup.lk - 1; i >= 0; i--)
+			for (int i = activeGroup.Index - 1; i >= 0; i--)
 			{
 				if (groups[i].Visible)
 				{
@@ -286,7 +286,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Sets the border flags of primaryHelper and secondaryHelper. Every border is drawn unless scrollLocation is RightBottom and
 		/// the appearance is Flat or PopUp, or the scroll-button style is Office2003. In that case
-		/// each side is chosen from z(), the button positions and the group count.
+		/// each side is chosen from BorderStyleInternal, the button positions and the group count.
 		/// </summary>
 		private void r()
 		{
@@ -301,8 +301,8 @@ namespace Janus.Windows.ButtonBar
                     {
                         BorderFlags bf = BorderFlags.Bottom;
 
-                        // Top border only when z() is None and primaryHelper is flush with workArea.Top.
-                        if (z() == BorderStyle.None)
+                        // Top border only when BorderStyleInternal is None and primaryHelper is flush with workArea.Top.
+                        if (BorderStyleInternal == BorderStyle.None)
                         {
                             if (primaryHelper.Bounds.Top == workArea.Top)
                             {
@@ -310,7 +310,7 @@ namespace Janus.Windows.ButtonBar
                             }
                         }
 
-                        if (z() != BorderStyle.Flat)
+                        if (BorderStyleInternal != BorderStyle.Flat)
                         {
                             bf = bf | BorderFlags.Right;
                         }
@@ -324,17 +324,17 @@ namespace Janus.Windows.ButtonBar
                         primaryHelper.qq = bf;
 
                         bf = BorderFlags.Top;
-                        if (z() != BorderStyle.Flat)
+                        if (BorderStyleInternal != BorderStyle.Flat)
                         {
                             bf = bf | BorderFlags.Right;
                         }
                         // Both branches add Bottom. It is left off only when secondaryHelper reaches workArea.Bottom
-                        // and z() is Flat.
+                        // and BorderStyleInternal is Flat.
                         if (this.secondaryHelper.Bounds.Bottom != workArea.Bottom)
                         {
                             bf |= BorderFlags.Bottom;
                         }
-                        else if (z() != BorderStyle.Flat)
+                        else if (BorderStyleInternal != BorderStyle.Flat)
                         {
                             bf = bf | BorderFlags.Bottom;
                         }
@@ -377,7 +377,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						BorderFlags bf = BorderFlags.Right;
 
-						if (z() == BorderStyle.None)
+						if (BorderStyleInternal == BorderStyle.None)
 						{
 							if (primaryHelper.Bounds.Left == workArea.Left)
 							{
@@ -385,7 +385,7 @@ namespace Janus.Windows.ButtonBar
 							}
 						}
 
-						if (z() != BorderStyle.Flat)
+						if (BorderStyleInternal != BorderStyle.Flat)
 						{
 							bf = bf | BorderFlags.Top;
 						}
@@ -395,17 +395,17 @@ namespace Janus.Windows.ButtonBar
 						primaryHelper.qq = bf;
 
 						bf = BorderFlags.Left;
-						if (z() != BorderStyle.Flat)
+						if (BorderStyleInternal != BorderStyle.Flat)
 						{
 							bf = bf | BorderFlags.Top;
 						}
-						// Right is left off only when secondaryHelper ends at workArea.Right and z() is Flat. In
+						// Right is left off only when secondaryHelper ends at workArea.Right and BorderStyleInternal is Flat. In
 						// horizontal mode both buttons always get Bottom.
 						if (this.secondaryHelper.Bounds.Right != workArea.Right)
 						{
 							bf |= BorderFlags.Right;
 						}
-						else if (z() != BorderStyle.Flat)
+						else if (BorderStyleInternal != BorderStyle.Flat)
 						{
 							bf = bf | BorderFlags.Right;
 						}
@@ -473,7 +473,7 @@ namespace Janus.Windows.ButtonBar
 							}
 
 							Rectangle r = new Rectangle(this.workArea.Left, top, this.workArea.Width, groupHeight);
-							group.a(r);
+							group.SetHeaderBounds(r);
 
 							if (group.Container)
 							{
@@ -513,11 +513,11 @@ namespace Janus.Windows.ButtonBar
 						}
                         else
                         {
-                            if (group.md && (group.ContainerControl != null))
+                            if (group.Container && (group.ContainerControl != null))
                             {
                                 group.ContainerControl.Visible = false;
                             }
-                            group.a(Rectangle.Empty);
+                            group.SetHeaderBounds(Rectangle.Empty);
                         }
 					}
 				}
@@ -526,7 +526,7 @@ namespace Janus.Windows.ButtonBar
                     this.clientArea = this.workArea;
                     foreach (ButtonBarGroup group in this.groups)
                     {
-                        group.a(Rectangle.Empty);
+                        group.SetHeaderBounds(Rectangle.Empty);
                     }
 
                     this.secondaryHelper.a(baseStyle);
@@ -554,7 +554,7 @@ namespace Janus.Windows.ButtonBar
 
                     if (this.activeGroup != null)
                     {
-                        if (this.activeGroup.md == true)
+                        if (this.activeGroup.Container == true)
                         {
                             if (this.activeGroup.ContainerControl != null)
                             {
@@ -641,7 +641,7 @@ namespace Janus.Windows.ButtonBar
                 // shown again here and given clientArea's bounds.
                 if (activeGroup != null)
                 {
-                    if (activeGroup.md == true)
+                    if (activeGroup.Container == true)
                     {
                         if (activeGroup.ContainerControl != null)
                         {
@@ -681,13 +681,13 @@ namespace Janus.Windows.ButtonBar
 			{
 				foreach (ButtonBarItem item in activeGroup.Items)
 				{
-					if (item.c().Contains(x, y))
+					if (item.Boundaries.Contains(x, y))
 					{
 						return item;
 					}
 					else if (activeGroup.View == ButtonBarView.LargeIcons)
 					{
-						Rectangle bounds = item.b();
+						Rectangle bounds = item.TextBounds;
 						bounds.Inflate(0, 2);
 						if (bounds.Contains(x, y))
 						{
@@ -755,9 +755,9 @@ namespace Janus.Windows.ButtonBar
 			if (orientation == ButtonBarOrientation.Horizontal && activeGroup.View == ButtonBarView.LargeIcons && firstVisibleItem != null)
 			{
 				middle = false;
-				if (dragItem.ms < firstVisibleItem.ms)
+				if (dragItem.Index < firstVisibleItem.Index)
 				{
-					firstVisibleItem = b(firstVisibleItem.ms);
+					firstVisibleItem = b(firstVisibleItem.Index);
 				}
 			}
 
@@ -778,18 +778,18 @@ namespace Janus.Windows.ButtonBar
 
 					if (targetItem != null)
 					{
-						int drag = dragItem.ms;
-						int drop2 = firstVisibleItem.ms;
-						int drop = targetItem.ms;
+						int drag = dragItem.Index;
+						int drop2 = firstVisibleItem.Index;
+						int drop = targetItem.Index;
 
-						ButtonBarGroup sourceGroup = dragItem.mp.a();
+						ButtonBarGroup sourceGroup = dragItem.Group;
 
 						// Removing dragItem shifts every later item down by one, so a forward move in
 						// the same group targets drop - 1. Example: moving index 2 onto index 5
 						// removes 2, and inserting at 4 puts dragItem just before the target item.
 						if (drop > drag)
 						{
-							if (middle && targetItem.mp.a() == sourceGroup)
+							if (middle && targetItem.Group == sourceGroup)
 							{
 								drop--;
 							}
@@ -824,11 +824,11 @@ namespace Janus.Windows.ButtonBar
 								this.firstVisibleItem = dragItem;
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.firstVisibleItem.h(targetItem.c().Top);
+									this.firstVisibleItem.BoundsY = targetItem.Boundaries.Top;
 								}
 								else
 								{
-									this.firstVisibleItem.g(targetItem.c().Left);
+									this.firstVisibleItem.BoundsX = targetItem.Boundaries.Left;
 								}
 							}
 							else if (dragItem == firstVisibleItem)
@@ -838,17 +838,17 @@ namespace Janus.Windows.ButtonBar
 								firstVisibleItem = activeGroup.Items[drop2];
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.firstVisibleItem.h(this.dragItem.c().Top);
+									this.firstVisibleItem.BoundsY = this.dragItem.Boundaries.Top;
 								}
 								else
 								{
-									this.firstVisibleItem.g(this.dragItem.c().Left);
+									this.firstVisibleItem.BoundsX = this.dragItem.Boundaries.Left;
 								}
 							}
 						}
 						else
 						{
-							if (targetItem.ms == oldItem.ms && dropAfterItem == true)
+							if (targetItem.Index == oldItem.Index && dropAfterItem == true)
 							{
 								activeGroup.Items.Insert(drop + 1, dragItem);
 								this.dropAfterItem = false;
@@ -862,11 +862,11 @@ namespace Janus.Windows.ButtonBar
 								firstVisibleItem = activeGroup.Items[drop2];
 								if (orientation == ButtonBarOrientation.Vertical)
 								{
-									this.firstVisibleItem.h(targetItem.c().Top);
+									this.firstVisibleItem.BoundsY = targetItem.Boundaries.Top;
 								}
 								else
 								{
-									this.firstVisibleItem.g(targetItem.c().Left);
+									this.firstVisibleItem.BoundsX = targetItem.Boundaries.Left;
 								}
 							}
 						}
@@ -877,7 +877,7 @@ namespace Janus.Windows.ButtonBar
 						// items and clears firstVisibleItem.
 						this.firstVisibleItem = null;
 
-						ButtonBarGroup sourceGroup = this.dragItem.mp.a();
+						ButtonBarGroup sourceGroup = this.dragItem.Group;
 						sourceGroup.Items.Remove(this.dragItem);
 
 						activeGroup.Items.Add(this.dragItem);
@@ -898,7 +898,7 @@ namespace Janus.Windows.ButtonBar
 					// targetIndex is read before the removal. The dragged group ends at the
 					// target's old index: with five groups, moving group 1 onto group 3 leaves it
 					// after the target, while moving group 3 onto group 1 leaves it before it.
-					int targetIndex = targetGroup.lk;
+					int targetIndex = targetGroup.Index;
 
 					// Selected is captured before the remove and insert and set again afterwards.
 					if (dragGroup.Selected)
@@ -1032,7 +1032,7 @@ namespace Janus.Windows.ButtonBar
 								return group.DisabledImageIndex;
 							}
 						}
-						else if (group.lr == ItemState.Focus || group.lr == ItemState.SelectedFocus)
+						else if (group.state == ItemState.Focus || group.state == ItemState.SelectedFocus)
 						{
 							if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.smallImageList.Images.Count)
 							{
@@ -1078,7 +1078,7 @@ namespace Janus.Windows.ButtonBar
 							return this.smallImageList.Images[group.DisabledImageIndex];
 						}
 					}
-					else if (group.lr == ItemState.Focus || group.lr == ItemState.SelectedFocus)
+					else if (group.state == ItemState.Focus || group.state == ItemState.SelectedFocus)
 					{
 						if (group.FocusImageIndex >= 0 && group.FocusImageIndex < this.smallImageList.Images.Count)
 						{
@@ -1123,7 +1123,7 @@ namespace Janus.Windows.ButtonBar
 							return item.SmallImageDisabledIndex;
 						}
 					}
-					else if (item.nk == ItemState.Focus || item.nk == ItemState.SelectedFocus)
+					else if (item.state == ItemState.Focus || item.state == ItemState.SelectedFocus)
 					{
 						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
@@ -1193,7 +1193,7 @@ namespace Janus.Windows.ButtonBar
 						return this.smallImageList.Images[item.SmallImageDisabledIndex];
 					}
 				}
-				else if (item.nk == ItemState.Focus || item.nk == ItemState.SelectedFocus)
+				else if (item.state == ItemState.Focus || item.state == ItemState.SelectedFocus)
 				{
 					if (this.activeGroup.View == ButtonBarView.LargeIcons)
 					{
@@ -1301,7 +1301,7 @@ namespace Janus.Windows.ButtonBar
 			}
 
 			// When firstVisibleItem is at index and dropAfterItem is false, the line sits 8 px inside clientArea's leading edge.
-			if (index == firstVisibleItem.ms && !dropAfterItem)
+			if (index == firstVisibleItem.Index && !dropAfterItem)
 			{
 				if (!noHorzo)
 				{
@@ -1318,7 +1318,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!dropAfterItem)
 					{
-						Rectangle bounds = this.activeGroup.Items[index].c();
+						Rectangle bounds = this.activeGroup.Items[index].Boundaries;
 
 						position = bounds.Top;
 						// SmallIcons narrows the line to the item's width minus 3 px on each side.
@@ -1338,11 +1338,11 @@ namespace Janus.Windows.ButtonBar
 					{
 						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.activeGroup.Items[index].b().Bottom;
+							position = this.activeGroup.Items[index].TextBounds.Bottom;
 						}
 						else
 						{
-							Rectangle bounds = this.activeGroup.Items[index].c();
+							Rectangle bounds = this.activeGroup.Items[index].Boundaries;
 							position = bounds.Bottom;
 
 							this.dropLineStart = bounds.Left + 3;
@@ -1356,22 +1356,22 @@ namespace Janus.Windows.ButtonBar
 					{
 						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.activeGroup.Items[index].b().Left - 3;
+							position = this.activeGroup.Items[index].TextBounds.Left - 3;
 						}
 						else
 						{
-							position = this.activeGroup.Items[index].c().Left - 3;
+							position = this.activeGroup.Items[index].Boundaries.Left - 3;
 						}
 					}
 					else
 					{
 						if (this.activeGroup.View == ButtonBarView.LargeIcons)
 						{
-							position = this.activeGroup.Items[index].b().Right;
+							position = this.activeGroup.Items[index].TextBounds.Right;
 						}
 						else
 						{
-							position = this.activeGroup.Items[index].c().Right;
+							position = this.activeGroup.Items[index].Boundaries.Right;
 						}
 					}
 				}

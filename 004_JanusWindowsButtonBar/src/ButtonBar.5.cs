@@ -40,7 +40,7 @@ namespace Janus.Windows.ButtonBar
 				dropButtonIndex = -1;
 			else
 			{
-				dropButtonIndex = group.lk;
+				dropButtonIndex = group.Index;
 				this.a(graphics, group.Bounds);
 			}
 			if (!ownsGraphics)
@@ -54,7 +54,7 @@ namespace Janus.Windows.ButtonBar
 			Rectangle bounds;
 			if (dropItemIndex != -1)
 			{
-				bounds = activeGroup.Items[dropItemIndex].c();
+				bounds = activeGroup.Items[dropItemIndex].Boundaries;
 				if (!a(ThemedArea.Items))
 				{
 					// The width is clipped so the inverted rectangle stops at the right edge of
@@ -77,8 +77,8 @@ namespace Janus.Windows.ButtonBar
 				dropItemIndex = -1;
 				return;
 			}
-			dropItemIndex = item.ms;
-			bounds = item.c();
+			dropItemIndex = item.Index;
+			bounds = item.Boundaries;
 			if (bounds.Right > clientArea.Right)
 				bounds.Width = clientArea.Right - bounds.Left;
 			this.a(graphics, bounds);
@@ -110,7 +110,7 @@ namespace Janus.Windows.ButtonBar
 			dragGroup = null;
 			dragItem = null;
 			if (selectedItem != null && !keepSelection)
-				selectedItem.nk = ItemState.Normal;
+				selectedItem.state = ItemState.Normal;
 			Invalidate();
 		}
 
@@ -232,7 +232,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!Object.ReferenceEquals(targetGroup, activeGroup) && targetGroup != null)
 					{
-						if (dropButtonIndex != targetGroup.lk)
+						if (dropButtonIndex != targetGroup.Index)
 							this.a(graphics, targetGroup);
 						// Hovering over another group for 400 ms switches to it while dragging an
 						// item. Auto-scroll below uses a faster 100 ms tick.
@@ -244,7 +244,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				else if (dragGroup != null && !Object.ReferenceEquals(dragGroup, targetGroup) && targetGroup != null)
 				{
-					if (targetGroup.lk != dropButtonIndex)
+					if (targetGroup.Index != dropButtonIndex)
 						this.a(graphics, targetGroup);
 				}
 				else if (Object.ReferenceEquals(dragGroup, targetGroup) && dropButtonIndex != -1)
@@ -307,38 +307,38 @@ namespace Janus.Windows.ButtonBar
 					targetItem = lastItem;
 					if (orientation == ButtonBarOrientation.Vertical)
 					{
-						if (point.Y < targetItem.b().Bottom)
+						if (point.Y < targetItem.TextBounds.Bottom)
 							targetItem = null;
 					}
 					else
 					{
-						int right = targetItem.b().Right;
+						int right = targetItem.TextBounds.Right;
 						if (activeGroup.View == ButtonBarView.SmallIcons)
-							right = targetItem.c().Right;
+							right = targetItem.Boundaries.Right;
 						if (point.X < right)
 							targetItem = null;
 					}
 				}
 				Graphics graphics = CreateGraphics();
-				if (dropButtonIndex != activeGroup.lk)
+				if (dropButtonIndex != activeGroup.Index)
 					this.a(graphics, activeGroup);
 				if (targetItem != null && !Object.ReferenceEquals(targetItem, dragItem))
 				{
-					int bottom = targetItem.b().Bottom;
+					int bottom = targetItem.TextBounds.Bottom;
 					if (activeGroup.View == ButtonBarView.SmallIcons || selectionArea == SelectionArea.FullItem)
-						bottom = targetItem.c().Bottom;
+						bottom = targetItem.Boundaries.Bottom;
 					if (dragStyle == DragStyle.InvertedRect)
 					{
-						if (targetItem.ms != dropItemIndex)
+						if (targetItem.Index != dropItemIndex)
 							this.a(graphics, targetItem);
 					}
 					else if (bottom <= clientArea.Bottom)
 					{
-						int index = targetItem.ms;
+						int index = targetItem.Index;
 						// Dropping an item straight after itself in its own group changes nothing.
 						// No marker is drawn then unless the target is the last item, where the
 						// drop goes after it.
-						if (index != dragItem.ms + 1 || !Object.ReferenceEquals(activeGroup, dragItem.mp.a()))
+						if (index != dragItem.Index + 1 || !Object.ReferenceEquals(activeGroup, dragItem.Group))
 						{
 							if (Object.ReferenceEquals(targetItem, lastItem))
 							{
@@ -348,8 +348,8 @@ namespace Janus.Windows.ButtonBar
 									// false), and the lower half inserts after it (dropAfterItem true). For
 									// example, Top 100 and bottom 120 give half 10, so y 110
 									// inserts before it.
-									int half = (bottom - targetItem.c().Top) / 2;
-									if (point.Y <= targetItem.c().Top + half)
+									int half = (bottom - targetItem.Boundaries.Top) / 2;
+									if (point.Y <= targetItem.Boundaries.Top + half)
 									{
 										dropAfterItem = false;
 										this.a(graphics, index);
@@ -362,8 +362,8 @@ namespace Janus.Windows.ButtonBar
 								}
 								else
 								{
-									int half = targetItem.c().Width / 2;
-									if (point.X <= targetItem.c().Left + half)
+									int half = targetItem.Boundaries.Width / 2;
+									if (point.X <= targetItem.Boundaries.Left + half)
 									{
 										dropAfterItem = false;
 										this.a(graphics, index);
@@ -381,7 +381,7 @@ namespace Janus.Windows.ButtonBar
 								this.a(graphics, index);
 							}
 						}
-						else if (targetItem.ms == lastItem.ms)
+						else if (targetItem.Index == lastItem.Index)
 						{
 							dropAfterItem = true;
 							this.a(graphics, index);
@@ -431,7 +431,7 @@ namespace Janus.Windows.ButtonBar
 			if (e.Action != DragAction.Continue && dragItem != null)
 			{
 				if (!Object.ReferenceEquals(dragItem, selectedItem) || !keepSelection)
-					dragItem.nk = ItemState.Normal;
+					dragItem.state = ItemState.Normal;
 				pressedItem = null;
 				return;
 			}
@@ -595,12 +595,12 @@ namespace Janus.Windows.ButtonBar
 							this.a(item.Cursor);
 							// The tooltip is rebuilt only when the hovered item changes, so a
 							// still mouse does not recreate it.
-							if (item.ToolTipText != String.Empty && toolTipItemIndex != item.ms)
+							if (item.ToolTipText != String.Empty && toolTipItemIndex != item.Index)
 							{
-								toolTipItemIndex = item.ms;
+								toolTipItemIndex = item.Index;
 								this.a(item.ToolTipText);
 							}
-							else if (toolTipItemIndex != item.ms && toolTip != null)
+							else if (toolTipItemIndex != item.Index && toolTip != null)
 							{
 								toolTip.Dispose();
 								toolTip = null;
@@ -627,12 +627,12 @@ namespace Janus.Windows.ButtonBar
 			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, dragGroup)) && group.Enabled)
 			{
 				this.a(group.Cursor);
-				if (group.ToolTipText != String.Empty && toolTipGroupIndex != group.lk)
+				if (group.ToolTipText != String.Empty && toolTipGroupIndex != group.Index)
 				{
-					toolTipGroupIndex = group.lk;
+					toolTipGroupIndex = group.Index;
 					this.a(group.ToolTipText);
 				}
-				else if (toolTipGroupIndex != group.lk && toolTip != null)
+				else if (toolTipGroupIndex != group.Index && toolTip != null)
 				{
 					toolTip.Dispose();
 					toolTip = null;
@@ -674,9 +674,9 @@ namespace Janus.Windows.ButtonBar
 				return;
 			editTextBox.Tag = item;
 			editTextBox.Text = item.Text;
-			Rectangle bounds = item.b();
+			Rectangle bounds = item.TextBounds;
 			if (activeGroup.View == ButtonBarView.SmallIcons)
-				bounds = item.c();
+				bounds = item.Boundaries;
 			else if (selectionArea == SelectionArea.FullItem)
 				bounds.Height += 6;
 			// The editor sits 2 px inside the item on every side.
@@ -842,7 +842,7 @@ namespace Janus.Windows.ButtonBar
 					if (item != null && item.Enabled && activeGroup.Enabled)
 					{
 						this.e((ButtonBarItem)null);
-						item.nk = ItemState.SelectedFocus;
+						item.state = ItemState.SelectedFocus;
 						pressedItem = item;
 						this.e(item);
 						dragItem = item;
@@ -854,7 +854,7 @@ namespace Janus.Windows.ButtonBar
 					ButtonBarGroup group = this.b(e.X, e.Y);
 					if (group != null && group.Enabled)
 					{
-						group.lr = ItemState.Selected;
+						group.state = ItemState.Selected;
 						focusedGroup = group;
 						Invalidate(group.Bounds);
 						dragItem = null;
@@ -918,11 +918,11 @@ namespace Janus.Windows.ButtonBar
 			if (!clientArea.Contains(e.X, e.Y))
 			{
 				ButtonBarGroup group = this.b(e.X, e.Y);
-				if (group != null && group.lr == ItemState.Selected)
+				if (group != null && group.state == ItemState.Selected)
 				{
 					GroupEventArgs groupArgs = new GroupEventArgs(group);
 					OnGroupClick(groupArgs);
-					group.lr = ItemState.Normal;
+					group.state = ItemState.Normal;
 					Invalidate(group.Bounds);
 					Update();
 					if (!Object.ReferenceEquals(group, activeGroup))
@@ -951,7 +951,7 @@ namespace Janus.Windows.ButtonBar
 						if (layoutHelper != null)
 						{
 							// Any pending layoutHelper is finished before the selection changes.
-							layoutHelper.qz();
+							layoutHelper.qBorderStyleInternal;
 							layoutHelper.b();
 							layoutHelper = null;
 						}
@@ -962,14 +962,14 @@ namespace Janus.Windows.ButtonBar
 					}
 					else if (pressedItem != null)
 					{
-						pressedItem.nk = ItemState.Normal;
+						pressedItem.state = ItemState.Normal;
 						f(pressedItem);
 						pressedItem = null;
 					}
 				}
 				else if (pressedItem != null)
 				{
-					pressedItem.nk = ItemState.Normal;
+					pressedItem.state = ItemState.Normal;
 					f(pressedItem);
 					pressedItem = null;
 				}
@@ -977,7 +977,7 @@ namespace Janus.Windows.ButtonBar
 			dragGroup = null;
 			dragItem = null;
 			// After release, a selected item that was left in a non-Normal state is redrawn.
-			if (selectedItem != null && selectedItem.nk != ItemState.Normal && !keepSelection)
+			if (selectedItem != null && selectedItem.state != ItemState.Normal && !keepSelection)
 			{
 				this.e(selectedItem);
 				this.e((ButtonBarItem)null);
@@ -1106,15 +1106,15 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (focusedGroup != null)
 				{
-					focusedGroup.lr = ItemState.Normal;
+					focusedGroup.state = ItemState.Normal;
 					Invalidate(focusedGroup.Bounds);
 				}
 				focusedGroup = group;
 				if (focusedGroup != null)
 				{
 					// Hover does not overwrite the Selected state of a pressed group.
-					if (focusedGroup.lr != ItemState.Selected)
-						focusedGroup.lr = ItemState.Focus;
+					if (focusedGroup.state != ItemState.Selected)
+						focusedGroup.state = ItemState.Focus;
 					Invalidate(focusedGroup.Bounds);
 				}
 			}
@@ -1141,7 +1141,7 @@ namespace Janus.Windows.ButtonBar
 					OnSelectingItem(cancelArgs);
 					if (cancelArgs.Cancel)
 					{
-						value.nk = ItemState.Normal;
+						value.state = ItemState.Normal;
 						value.a(false);
 						Invalidate();
 						return;
@@ -1150,9 +1150,9 @@ namespace Janus.Windows.ButtonBar
 					// bounds are cleared first.
 					if (selectedItem != null)
 					{
-						selectedItem.nk = ItemState.Normal;
+						selectedItem.state = ItemState.Normal;
 						selectedItem.a(false);
-						Invalidate(Rectangle.Inflate(selectedItem.c(), 4, 4));
+						Invalidate(Rectangle.Inflate(selectedItem.Boundaries, 4, 4));
 						Update();
 					}
 					selectedItem = value;
@@ -1164,13 +1164,13 @@ namespace Janus.Windows.ButtonBar
 					{
 						// Selecting an item in another group switches SelectedGroup to that group.
 						// This happens after ItemSelected is raised and before EnsureVisible.
-						if (!Object.ReferenceEquals(selectedItem.mp.a(), activeGroup))
+						if (!Object.ReferenceEquals(selectedItem.Group, activeGroup))
 						{
-							SelectedGroup = selectedItem.mp.a();
+							SelectedGroup = selectedItem.Group;
 							Update();
 						}
 						if (keepSelection)
-							selectedItem.nk = ItemState.Selected;
+							selectedItem.state = ItemState.Selected;
 						EnsureVisible(selectedItem);
 					}
 					Invalidate();

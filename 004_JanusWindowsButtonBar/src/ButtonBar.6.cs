@@ -61,11 +61,11 @@ namespace Janus.Windows.ButtonBar
 			// area the second loop wins and the item's top (or left) edge is what ends up visible.
 			// Vertically the bottom test uses RectangleOuter but the top test uses RectangleInner.
 			if (orientation == ButtonBarOrientation.Vertical) {
-				while (item.RectangleOuter.Bottom > clientArea.Bottom) this.ScrollDown();
-				while (item.RectangleInner.Top < clientArea.Top) this.ScrollUp();
+				while (item.Boundaries.Bottom > clientArea.Bottom) this.ScrollDown();
+				while (item.Boundaries.Top < clientArea.Top) this.ScrollUp();
 			} else {
-				while (item.RectangleInner.Right > clientArea.Right) this.ScrollDown();
-				while (item.RectangleInner.Left < clientArea.Left) this.ScrollUp();
+				while (item.Boundaries.Right > clientArea.Right) this.ScrollDown();
+				while (item.Boundaries.Left < clientArea.Left) this.ScrollUp();
 			}
 			this.Invalidate();
 		}
@@ -170,7 +170,7 @@ namespace Janus.Windows.ButtonBar
 			get {
 				// None is kept as is. Otherwise an Office2003 border style always paints as Flat.
 				if (BorderStyle == Janus.Windows.ButtonBar.BorderStyle.None) return BorderStyle;
-				if (VisualStyleInternal(ThemedArea.Border) == VisualStyle.Office2003) {
+				if (c(ThemedArea.Border) == VisualStyle.Office2003) {
 					return Janus.Windows.ButtonBar.BorderStyle.Flat;
 				} else return BorderStyle;
 			}
@@ -514,7 +514,7 @@ namespace Janus.Windows.ButtonBar
 				bEnabled = this.Enabled && group.Enabled;
 
 				// Check if the mouse is over the group.
-				if (group.mouseState == ItemState.Focus || group.mouseState == ItemState.SelectedFocus)
+				if (group.state == ItemState.Focus || group.state == ItemState.SelectedFocus)
 				{
 					if (bEnabled != false)
 						fmtLayout = fmtLayout.Merge(fmtActiveStyle);
@@ -541,15 +541,15 @@ namespace Janus.Windows.ButtonBar
 			if (area == ButtonBarArea.Item) {
 				fmtLayoutMainItems = fmtLayoutMainItems.Merge(btnItem.FormatStyle);
 				// Is it selected?
-				if (btnItem.mouseState == ItemState.Selected)
+				if (btnItem.state == ItemState.Selected)
 				{
 					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtSelectedStyle);
 				}
-				else if (btnItem.mouseState == ItemState.Focus)
+				else if (btnItem.state == ItemState.Focus)
 				{
 					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtItemActiveStyle);
 				}
-				else if (btnItem.mouseState == ItemState.SelectedFocus)	{
+				else if (btnItem.state == ItemState.SelectedFocus)	{
 					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtSelectedStyle);
 					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtItemActiveStyle);
 				}
@@ -575,7 +575,7 @@ namespace Janus.Windows.ButtonBar
 			} else if (area == ButtonBarArea.Item) {
 				ButtonBarItem item = (ButtonBarItem)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
-				return fmt.GetBrush(item.RectangleInner);
+				return fmt.GetBrush(item.Boundaries);
 			} else {
 				// The discarded cast checks obj's type and throws InvalidCastException when the
 				// wrong object is passed for the area.
@@ -692,7 +692,7 @@ namespace Janus.Windows.ButtonBar
 				} else {
 					ButtonBarFormatStyle fmtStyleItem = fmtLayoutMainItems.Merge(itm.FormatStyle);
 					if (grp.View == ButtonBarView.SmallIcons) {
-						DrawLargeIconDetails(g, itm, itm.RectangleInner, fmtStyleItem, false);
+						DrawLargeIconDetails(g, itm, itm.Boundaries, fmtStyleItem, false);
 					} else {
 						DrawSmallIconDetails(g, itm, fmtStyleItem, false);
 					}
@@ -709,7 +709,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			long lastTime = DateTime.Now.Ticks;
 
-			VisualStyle gradientRenderingStyle = VisualStyleInternal(ThemedArea.Groups);
+			VisualStyle gradientRenderingStyle = c(ThemedArea.Groups);
 
 			Rectangle brRTmp = rect;
 			// Text rectangle, for example with rect = (0,0,100,24): Inflate gives (2,2,96,20),
@@ -733,13 +733,13 @@ namespace Janus.Windows.ButtonBar
 			Rectangle rcText = Rectangle.Empty;
 			// A hovered Light3D header is drawn as Standard unless the style is Office2003. A
 			// selected header is painted white in non-Office2003 styles and checked in Office2003.
-			if (group.mouseState == ItemState.Focus) {
+			if (group.state == ItemState.Focus) {
 				bChecked = true;
 				if ((groupAppearance == GroupAppearance.Light3D) && (gradientRenderingStyle != VisualStyle.Office2003)) {
 					actualGroupAppearance = GroupAppearance.Standard;
 				}
 				actualFmtStyle = fmtStyleHeader.Merge(fmtActiveStyle);
-			} else if (group.mouseState == ItemState.Selected || group.mouseState == ItemState.SelectedFocus) {
+			} else if (group.state == ItemState.Selected || group.state == ItemState.SelectedFocus) {
 				if (gradientRenderingStyle != VisualStyle.Office2003) {
 					paintWhite = true;
 				} else {
@@ -947,7 +947,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (activeGroup != null) {
 				// Draw the group's items again.
-				Invalidate(item.RectangleInner);
+				Invalidate(item.Boundaries);
 
 				// In LargeIcons view the text rectangle is invalidated on its own, not assumed to
 				// be inside RectangleInner.
@@ -1033,7 +1033,7 @@ namespace Janus.Windows.ButtonBar
 					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1],
 						internalImageList.Images[2], internalImageList.Images[3]);
 				}
-				VisualStyle vsStyleBackground = VisualStyleInternal(ThemedArea.Background);
+				VisualStyle vsStyleBackground = c(ThemedArea.Background);
 
 				float rot = 0;
 				if (orientation == ButtonBarOrientation.Horizontal) {

@@ -375,7 +375,7 @@ namespace Janus.Windows.ButtonBar
 						item.a(Rectangle.Empty);
 						continue;
 					}
-					Rectangle itemRect = Rectangle.Intersect(rec2, item.c());
+					Rectangle itemRect = Rectangle.Intersect(rec2, item.Boundaries);
 
 					if (itemRect.IsEmpty)
 						continue;
@@ -384,12 +384,12 @@ namespace Janus.Windows.ButtonBar
 
 					if (onlyHandleOwnerDrawnItems)
 					{
-						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.c(), item);
+						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.Boundaries, item);
 						OnDrawButtonBarArea(e);
 						handled = e.Handled;
 					}
 					if (!handled)
-						a(grfx, item, item.c(), itemStyle, true);
+						a(grfx, item, item.Boundaries, itemStyle, true);
 
 					if (itemStyle != groupItemsFormatStyle)
 						itemStyle.d();
@@ -408,7 +408,7 @@ namespace Janus.Windows.ButtonBar
 					}
 					// Union covers image and text. If only the text is invalidated, the item is
 					// still redrawn.
-					Rectangle itemRect = Rectangle.Intersect(rec2, Rectangle.Union(item.c(), item.b()));
+					Rectangle itemRect = Rectangle.Intersect(rec2, Rectangle.Union(item.Boundaries, item.TextBounds));
 
 					if (itemRect.IsEmpty)
 						continue;
@@ -417,7 +417,7 @@ namespace Janus.Windows.ButtonBar
 
 					if (onlyHandleOwnerDrawnItems)
 					{
-						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.c(), item);
+						DrawButtonBarAreaEventArgs e = new DrawButtonBarAreaEventArgs(grfx, this, ButtonBarArea.Item, item.Boundaries, item);
 						OnDrawButtonBarArea(e);
 						handled = e.Handled;
 					}
@@ -561,8 +561,8 @@ namespace Janus.Windows.ButtonBar
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Up Button
-					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.ms == firstItem.ms &&
-						firstVisibleItem.c().Top >= clientArea.Top))
+					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.Index == firstItem.Index &&
+						firstVisibleItem.Boundaries.Top >= clientArea.Top))
 					{
 						primaryHelper.a(false);
 					}
@@ -589,7 +589,7 @@ namespace Janus.Windows.ButtonBar
 							// In LargeIcons the text rectangle lies below the image, so the last
 							// item's text bottom decides. The button is also hidden when firstVisibleItem is
 							// already the last item.
-							if (lastItem.b().Bottom <= clientArea.Bottom || firstVisibleItem.ms == lastItem.ms)
+							if (lastItem.TextBounds.Bottom <= clientArea.Bottom || firstVisibleItem.Index == lastItem.Index)
 								secondaryHelper.a(false);
 							else
 								secondaryHelper.a(true);
@@ -597,7 +597,7 @@ namespace Janus.Windows.ButtonBar
 						else
 						{
 							//for Small Icons
-							if (lastItem.c().Bottom <= clientArea.Bottom)
+							if (lastItem.Boundaries.Bottom <= clientArea.Bottom)
 								secondaryHelper.a(false);
 							else
 								secondaryHelper.a(true);
@@ -620,7 +620,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					//If the image of the selected item is outside the ClientRectangle
 					//show the Left Button
-					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.ms == firstItem.ms && firstVisibleItem.c().Left >= clientArea.Left))
+					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.Index == firstItem.Index && firstVisibleItem.Boundaries.Left >= clientArea.Left))
 					{
 						primaryHelper.a(false);
 					}
@@ -638,7 +638,7 @@ namespace Janus.Windows.ButtonBar
 						{
 							// There is a 10 px slack. If the last image ends at 95 and clientArea.Right is
 							// 100, then 105 > 100, so the right button can still show.
-							if (lastItem.c().Right + 10 <= clientArea.Right || this.firstVisibleItem == lastItem)
+							if (lastItem.Boundaries.Right + 10 <= clientArea.Right || this.firstVisibleItem == lastItem)
 							{
 								secondaryHelper.a(false);
 							}
@@ -646,7 +646,7 @@ namespace Janus.Windows.ButtonBar
 							{
 								secondaryHelper.a(false);
 							}
-							else if (lastItem.c().Left != this.firstVisibleItem.c().Left)
+							else if (lastItem.Boundaries.Left != this.firstVisibleItem.Boundaries.Left)
 							{
 								secondaryHelper.a(true);
 							}
@@ -802,7 +802,7 @@ namespace Janus.Windows.ButtonBar
 			workArea = rec;
 
 			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
-			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			if (this.a(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (scrollHelper == null)
 					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
@@ -812,16 +812,16 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				if (z() == Janus.Windows.ButtonBar.BorderStyle.Standard)
+				if (BorderStyleInternal == Janus.Windows.ButtonBar.BorderStyle.Standard)
 				{
 					borderStyle = newBorderStyle.Sunken;
 				}
-				else if (z() == Janus.Windows.ButtonBar.BorderStyle.Flat)
+				else if (BorderStyleInternal == Janus.Windows.ButtonBar.BorderStyle.Flat)
 				{
 					borderStyle = newBorderStyle.Flat;
 				}
 
-				if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
+				if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 				{
 					it.b(this.BackColor);
 					it.i(this.flatBorderColor);
@@ -858,7 +858,7 @@ namespace Janus.Windows.ButtonBar
 			rec = base.ClientRectangle;
 			workArea = rec;
 
-			if (this.a(ThemedArea.Border) && z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			if (this.a(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
@@ -872,7 +872,7 @@ namespace Janus.Windows.ButtonBar
 					rec = JNSN.a(grfx, scrollHelper.a(), rec);
 				}
 			}
-			else if (z() != Janus.Windows.ButtonBar.BorderStyle.None)
+			else if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				it.b(this.BackColor);
 				it.i(this.flatBorderColor);
@@ -1089,7 +1089,7 @@ namespace Janus.Windows.ButtonBar
 
 			GroupAppearance groupAppearance = GroupAppearance.Flat;
 
-			Rectangle imageRectangle = item.c();
+			Rectangle imageRectangle = item.Boundaries;
 			Rectangle imageToDraw = imageRectangle;
 
 			//Create the rectangle to draw the image stretch
@@ -1104,18 +1104,18 @@ namespace Janus.Windows.ButtonBar
 
 			ButtonBarFormatStyle aux2 = itemStyleToUse;
 
-			if (item.nk == ItemState.Selected && itemEnabled)
+			if (item.state == ItemState.Selected && itemEnabled)
 			{
 				aux2 = itemStyleToUse.a(selectedItemFormatStyle);
 				hasUser32 = true;
 				itemSelected = true;
 			}
-			else if (item.nk == ItemState.Focus && itemEnabled)
+			else if (item.state == ItemState.Focus && itemEnabled)
 			{
 				aux2 = itemStyleToUse.a(hoverItemFormatStyle);
 				itemFocused = true;
 			}
-			else if (item.nk == ItemState.SelectedFocus)
+			else if (item.state == ItemState.SelectedFocus)
 			{
 				if (itemEnabled)
 				{
@@ -1275,7 +1275,7 @@ namespace Janus.Windows.ButtonBar
 			if (itemAppearance == ItemAppearance.Flat || vs == VisualStyle.Office2003)
 				nst = true;
 
-			System.Drawing.Rectangle textRectangle = item.b();
+			System.Drawing.Rectangle textRectangle = item.TextBounds;
 			System.Drawing.StringFormat stringFormat = new System.Drawing.StringFormat();
 			System.Drawing.Font textFont = itemFormatStyle.a(Font);
 

@@ -111,17 +111,17 @@ namespace Janus.Windows.ButtonBar
 
             ButtonBarFormatStyle itemStyle = style;
 
-            if (item.itemState == ItemState.Selected)
+            if (item.state == ItemState.Selected)
             {
                 itemStyle = style.Merge(selectedItemFormatStyle);
                 drawSelected = true; drawSelected1 = true;
             }
-            else if (item.itemState == ItemState.Focus)
+            else if (item.state == ItemState.Focus)
             {
                 itemStyle = style.Merge(hoverItemFormatStyle);
                 drawHot = true;
             }
-            else if (item.itemState == ItemState.SelectedFocus)
+            else if (item.state == ItemState.SelectedFocus)
             {
                 // Selected and hover styles are layered in that order, so hover wins where both
                 // set a value. The intermediate is released only when Merge returned a different
@@ -534,14 +534,14 @@ namespace Janus.Windows.ButtonBar
         [Description("Specifies the level of alpha (transparency) to use in the background."), DefaultValue(AlphaMode.Empty)]
         public AlphaMode BackColorAlphaMode
         {
-            get { return backColorAlphaMode; }
+            get { return backgroundAlphaMode; }
             set
             {
                 if (!Enum.IsDefined(typeof(AlphaMode), value))
                     throw new InvalidEnumArgumentException();
-                if (value != this.backColorAlphaMode)
+                if (value != this.backgroundAlphaMode)
                 {
-                    backColorAlphaMode = value;
+                    backgroundAlphaMode = value;
                     Invalidate();
                 }
             }
@@ -558,14 +558,14 @@ namespace Janus.Windows.ButtonBar
         [Description("Specifyies the level of alpha (transparency) to use in the foreground."), DefaultValue(AlphaMode.Empty)]
         public AlphaMode ForeColorAlphaMode
         {
-            get { return foreColorAlphaMode; }
+            get { return fontAlphaMode; }
             set
             {
                 if (!Enum.IsDefined(typeof(AlphaMode), value))
                     throw new InvalidEnumArgumentException();
-                if (this.foreColorAlphaMode != value)
+                if (this.fontAlphaMode != value)
                 {
-                    foreColorAlphaMode = value;
+                    fontAlphaMode = value;
                     Invalidate();
                 }
             }
@@ -575,14 +575,14 @@ namespace Janus.Windows.ButtonBar
         /// </summary>
         private AlphaMode GetBackColorAlphaMode()
         {
-            if (this.backColorAlphaMode != AlphaMode.Empty)
-                return this.backColorAlphaMode;
+            if (this.backgroundAlphaMode != AlphaMode.Empty)
+                return this.backgroundAlphaMode;
             return this.alphaMode;
         }
         private AlphaMode GetForeColorAlphaMode()
         {
-            if (this.foreColorAlphaMode != AlphaMode.Empty)
-                return this.foreColorAlphaMode;
+            if (this.fontAlphaMode != AlphaMode.Empty)
+                return this.fontAlphaMode;
             return this.alphaMode;
         }
     }

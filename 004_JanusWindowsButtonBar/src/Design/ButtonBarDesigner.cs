@@ -149,8 +149,8 @@ namespace Janus.Windows.ButtonBar.Design
 			ButtonBarItem ii=new ButtonBarItem("Item");
 			// The existing items are copied into a list so GetTempKey can choose a key that none
 			// of them already uses.
-			ArrayList keys=new ArrayList(ibb.selectedGroup.Items.Count);
-			foreach(ButtonBarItem b in ibb.selectedGroup.Items)
+			ArrayList keys=new ArrayList(ibb.SelectedGroup.Items.Count);
+			foreach(ButtonBarItem b in ibb.SelectedGroup.Items)
 			{
 				keys.Add(b);
 			}
@@ -219,7 +219,7 @@ namespace Janus.Windows.ButtonBar.Design
 					// Select the group whose header was hit.
 					foreach(ButtonBarGroup bgroup in buttonBar.Groups)
 					{
-						if(bgroup.HeaderRectangle.Contains(mousePoint))
+						if(bgroup.GetHeaderBounds().Contains(mousePoint))
 						{
 							buttonBar.SelectedGroup=bgroup;
 						}

@@ -381,7 +381,7 @@ namespace Janus.Windows.ButtonBar.Design
 
 			foreach (ButtonBarGroup c2 in _buttonBar.Groups)
 			{
-				col = c2.Clone();
+				col = c2.CloneGroup();
 				foreach (ButtonBarItem c3 in c2.Items)
 				{
 					c = c3.Clone();
@@ -428,7 +428,7 @@ namespace Janus.Windows.ButtonBar.Design
 
 					foreach (ButtonBarItem c in column.Items)
 					{
-						TreeNode itemTreeNode = new TreeNode("(" + c.Row + ") " + c.Key, 15, 15);
+						TreeNode itemTreeNode = new TreeNode("(" + c.Index + ") " + c.Key, 15, 15);
 						itemTreeNode.Tag = c;
 						itemsTreeNode.Nodes.Add(itemTreeNode);
 					}
@@ -606,7 +606,7 @@ namespace Janus.Windows.ButtonBar.Design
 						// position. For example, with 3 groups the new one is labelled "(3) ...".
 						globalTreeNode = new TreeNode("(" + groupsNode.Nodes.Count + ") " + column.Key, 13, 13);
 						globalTreeNode.Tag = column;
-						column.RawOwner = (ButtonBarGroupCollection) groupsNode.Tag;
+						column.groupCollection = (ButtonBarGroupCollection) groupsNode.Tag;
 						groupsNode.Nodes.Add(globalTreeNode);
 						treeView.SelectedNode = globalTreeNode;
 						// Each new group gets its Items node at once to keep the rule that the
@@ -768,7 +768,7 @@ namespace Janus.Windows.ButtonBar.Design
 					ButtonBarItem item = (ButtonBarItem) tn.Nodes[i].Tag;
 					// Clears the owner set by NewItemNode, so AddRange receives items with no
 					// owner.
-					item.RawOwner = null;
+					item.collection = null;
 					itemTable[i] = item;
 				}
 
@@ -781,7 +781,7 @@ namespace Janus.Windows.ButtonBar.Design
 		{
 			foreach (ButtonBarItem i in buttonBarGroup.Items)
 			{
-				if (i.RawOwner == null)
+				if (i.collection == null)
 				{
 					buttonBarGroup.Items.Remove(i);
 				}
@@ -799,7 +799,7 @@ namespace Janus.Windows.ButtonBar.Design
 			foreach (TreeNode tn in groupsNode.Nodes)
 			{
 				buttonBarGroup = (ButtonBarGroup) tn.Tag;
-				if (buttonBarGroup.RawOwner == null)
+				if (buttonBarGroup.groupCollection == null)
 				{
 					_buttonBar.Groups.Remove(buttonBarGroup);
 				}
@@ -877,7 +877,7 @@ namespace Janus.Windows.ButtonBar.Design
 				}
 				// The owner is set before the key is generated, and CopyTreeToItems clears it
 				// again when the item is committed.
-				item.RawOwner = (ButtonBarItemCollection) currNode.Tag;
+				item.collection = (ButtonBarItemCollection) currNode.Tag;
 				item.Key = DesignHelper.GetTempKey(typeof(ButtonBarItem), "Item", 1, keys);
 
 				globalNewNode = new TreeNode("(" + currNode.Nodes.Count + ") " + item.Key, 15, 15);
