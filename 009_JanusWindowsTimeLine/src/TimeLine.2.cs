@@ -501,9 +501,9 @@ namespace Janus.Windows.TimeLine
 			if ((mode & PersistenceMode.InternalImageList) != PersistenceMode.None)
 				this.SaveInternalImageList(writer);
 			if ((mode & PersistenceMode.AppearanceProperties) != PersistenceMode.None)
-				this.SaveAppearanceProperties(writer);
+				this.SaveAppearanceLayout(writer);
 			if ((mode & PersistenceMode.OtherProperties) != PersistenceMode.None)
-				this.SaveOtherProperties(writer);
+				this.SaveBehaviorLayout(writer);
 
 		}
 		#region IJanusXmlLayoutsSupport Members

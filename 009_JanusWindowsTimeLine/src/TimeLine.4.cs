@@ -193,7 +193,7 @@ namespace Janus.Windows.TimeLine
             // and unbound from its data source.
             if (tempLayout == null || tempLayout.LayoutString == string.Empty)
             {
-                Deserialize(new JanusLayoutReader(), PersistenceMode.None);
+                LoadLayoutProperties(new JanusLayoutReader(), PersistenceMode.None);
                 this.SetDataSource(null, new BindingMemberInfo(string.Empty), true);
             }
             else
@@ -240,7 +240,7 @@ namespace Janus.Windows.TimeLine
             // current binding and CurrentLayout is not changed.
             if (data != null)
             {
-                this.Deserialize(data.GetLayoutReader(), tempLayout.GetPersistenceMode());
+                this.LoadLayoutProperties(data.GetLayoutReader(), tempLayout.GetPersistenceMode());
                 this.SetDataSource(dataSource, dataMember, true);
             }
         }
@@ -283,7 +283,7 @@ namespace Janus.Windows.TimeLine
                         JanusLayoutReader reader = JanusLayoutReader.FromString(value);
 
                         PropertyValue data = reader[PropNames.TimeLine];
-                        this.Deserialize(data.GetLayoutReader(),
+                        this.LoadLayoutProperties(data.GetLayoutReader(),
                                          PersistenceMode.Fields |
                                          PersistenceMode.StoredFilters |
                                          PersistenceMode.FilterCondition |
@@ -300,7 +300,7 @@ namespace Janus.Windows.TimeLine
                     }
                 }
                 else
-                    this.Deserialize(new JanusLayoutReader(),
+                    this.LoadLayoutProperties(new JanusLayoutReader(),
                         PersistenceMode.None);
             }
         }
@@ -334,7 +334,7 @@ namespace Janus.Windows.TimeLine
                                                 PersistenceMode.Groups |
                                                 PersistenceMode.WorkingHourSchema);
                     JanusLayoutWriter jlw = new JanusLayoutWriter();
-                    this.Serialize(jlw, layout.GetPersistenceMode());
+                    this.SaveLayoutProperties(jlw, layout.GetPersistenceMode());
 
                     JanusLayoutWriter.StoreInLayout(PropNames.TimeLine, jlw, layout);
 
@@ -433,7 +433,7 @@ namespace Janus.Windows.TimeLine
 
             // Serialize layout. Not layout string.
             JanusLayoutWriter jlw = new JanusLayoutWriter();
-            this.Serialize(jlw, layout.GetPersistenceMode());
+            this.SaveLayoutProperties(jlw, layout.GetPersistenceMode());
 
             JanusLayoutWriter.StoreInLayout(PropNames.TimeLine, jlw, layout);
 
@@ -446,7 +446,7 @@ namespace Janus.Windows.TimeLine
         internal string GetLayoutStr(PersistenceMode mode)
         {
             JanusLayoutWriter jlw = new JanusLayoutWriter();
-            this.Serialize(jlw, mode);
+            this.SaveLayoutProperties(jlw, mode);
 
             // The serialized control is wrapped under the TimeLine key, which is the shape the
             // LayoutData setter expects when it reads the key back.
@@ -472,7 +472,7 @@ namespace Janus.Windows.TimeLine
                 // cleared and refilled.
                 this.CurrentLayout = null;
                 JanusLayoutReader oldLayouts = row.GetLayoutReader();
-                this.Deserialize(oldLayouts, PersistenceMode.None);
+                this.LoadLayoutProperties(oldLayouts, PersistenceMode.None);
                 this.layouts.Clear();
                 row = oldLayouts["Layouts"];
                 if (row != null)

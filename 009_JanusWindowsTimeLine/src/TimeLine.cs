@@ -454,74 +454,74 @@ namespace Janus.Windows.TimeLine
                 // written only when its flag is set. Check that polarity before adding a flag.
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.Fields) == 0)
                 {
-                    d(info);
+                    SaveFields(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.Groups) == 0)
                 {
-                    this.b(info);
+                    this.SaveGroups(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.WorkingHourSchema) != 0)
                 {
-                    c(info);
+                    SaveWorkingHoursSchema(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.GroupHeaderTotals) == 0)
                 {
-                    g(info);
+                    SaveGroupHeaderTotals(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.StoredFilters) == 0)
                 {
-                    h(info);
+                    SaveStoredFilters(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.FilterCondition) == 0)
                 {
-                    i(info);
+                    SaveFilterCondition(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.InternalImageList) == 0)
                 {
-                    j(info);
+                    SaveInternalImageList(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.AppearanceProperties) == 0)
                 {
-                    m(info);
+                    SaveAppearanceLayout(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.OtherProperties) == 0)
                 {
-                    k(info);
+                    SaveBehaviorLayout(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.FormatConditions) == 0)
                 {
-                    e(info);
+                    SaveFormatConditions(info);
                 }
 
                 if ((this.currentLayout.GetPersistenceMode() & PersistenceMode.DropDownCalendar) == 0)
                 {
-                    l(info);
+                    SaveCalendarLayout(info);
                 }
             }
             else
             {
                 // With no current layout, every section is written, in the same order as the
                 // masked branch above. Keep the two sequences in step when adding a section.
-                d(info);
-                this.b(info);
-                c(info);
-                g(info);
-                h(info);
-                i(info);
-                j(info);
-                m(info);
-                k(info);
-                e(info);
-                l(info);
+                SaveFields(info);
+                this.SaveGroups(info);
+                SaveWorkingHoursSchema(info);
+                SaveGroupHeaderTotals(info);
+                SaveStoredFilters(info);
+                SaveFilterCondition(info);
+                SaveInternalImageList(info);
+                SaveAppearanceLayout(info);
+                SaveBehaviorLayout(info);
+                SaveFormatConditions(info);
+                SaveCalendarLayout(info);
             }
         }
 
