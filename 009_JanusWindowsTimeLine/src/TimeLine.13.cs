@@ -395,7 +395,7 @@ namespace Janus.Windows.TimeLine
 						Rectangle textBounds = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
 						int viewLeft = GetItemsAreaLeft(ClientRectangle.Left);
 						// The editor is clipped to the visible items area. Example: viewLeft 41, X
-						// 30 and Width 100 become X 41 and Width 89; it or iu is cleared on the
+						// 30 and Width 100 become X 41 and Width 89; showLeftBorder or showRightBorder is cleared on the
 						// side that was cut.
 						if (textBounds.X < viewLeft)
 						{

@@ -176,7 +176,7 @@ namespace Janus.Windows.TimeLine
 			// Tool tip ticks use the system double-click time, so a click can be told apart from a
 			// hover before a tip is shown.
 			timer.Interval = SystemInformation.DoubleClickTime;
-			timer.Tick += new EventHandler(this.HandleToolTipOnTick);
+			timer.Tick += new EventHandler(this.OnPartialRefreshTimerTick);
 			this.items = new TimeLineItemCollection(this, true);
 			layoutItems = new TimeLineItemCollection(this, false);
 			selectedItems = new TimeLineSelectedItemCollection(this);
@@ -410,7 +410,7 @@ namespace Janus.Windows.TimeLine
 			if (flag3)
 				LoadAppearanceProperties(reader);
 			if (flag4)
-				LoadOtherProperties(reader);
+				LoadBehaviorLayout(reader);
 
 			if (flag9)
 			{
