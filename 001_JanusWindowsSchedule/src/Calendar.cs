@@ -920,10 +920,10 @@ namespace Janus.Windows.Schedule
 								}
 							}
 						}
-						else if (schedule.startDragAppointments != null )
+						else if (schedule.draggedAppointments != null )
 						{
 							// Copy mode
-							foreach(ScheduleAppointment app in schedule.startDragAppointments)
+							foreach(ScheduleAppointment app in schedule.draggedAppointments)
 							{
 								appStart = app.StartTime;
 								DateTime newStartDateTime = appStart.AddDays(iDiferenciaDias);

@@ -152,12 +152,12 @@ namespace Janus.Windows.Schedule
 			DateTime date = this.currentDate.AddDays(iday);
 			// A shift is rejected if the last visible day would fall after e(aeu) or the first
 			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
-			if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
+			if (date.AddDays(dnumber - 1) > this.EndDay(this.maxDate))
 			{
 				base.verticalScroll.Value = this.firstVisibleRow;
 				return;
 			}
-			if (date < this.f(this.minDate))
+			if (date < this.FirstDay(this.minDate))
 			{
 				base.verticalScroll.Value = this.firstVisibleRow;
 				return;
@@ -185,12 +185,12 @@ namespace Janus.Windows.Schedule
 				}
 
 				DateTime date = this.currentDate.AddDays(iday);
-				if (date.AddDays(dnumber - 1) > this.e(this.maxDate))
+				if (date.AddDays(dnumber - 1) > this.EndDay(this.maxDate))
 				{
 					base.verticalScroll.Value = this.firstVisibleRow;
 					return;
 				}
-				if (date < this.f(this.minDate))
+				if (date < this.FirstDay(this.minDate))
 				{
 					base.verticalScroll.Value = this.firstVisibleRow;
 					return;

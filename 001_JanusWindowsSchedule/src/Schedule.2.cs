@@ -469,7 +469,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (View == ScheduleView.WorkWeek)
 					{
-						UpdateViewDates();
+						UpdateVisibleDates();
 					}
 					else
 					{
@@ -481,7 +481,7 @@ namespace Janus.Windows.Schedule
 						firstVisibleRow += currentViewIndex;
 						ScheduleScrollInfo scrollInfo = base.GetScrollInfo();
 						scrollInfo.SetValue(scrollInfo.GetValue() + currentViewIndex);
-						UpdateViewDates();
+						UpdateVisibleDates();
 					}
 
 					// The day view keeps its tooltip as it is when the date changes.
@@ -826,7 +826,7 @@ namespace Janus.Windows.Schedule
 					InvalidateSchedule();
 					if (view != ScheduleView.DayView)
 					{
-						UpdateViewDates();
+						UpdateVisibleDates();
 					}
 					else if (view == ScheduleView.DayView)
 					{

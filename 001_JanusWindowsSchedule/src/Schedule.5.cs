@@ -99,7 +99,7 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						dateTime = selectionRange.Start;
-						dateTime3 = e(dateTime.Date);
+						dateTime3 = EndDay(dateTime.Date);
 						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
 					}
 					// Anchor and caret move only when a date was found. MinValue means no date.
@@ -1155,7 +1155,7 @@ namespace Janus.Windows.Schedule
 						DateTime dateTime = DateTime.MinValue;
 						if (view == ScheduleView.DayView)
 						{
-							this.e(point);
+							this.EndDay(point);
 							if (headerControl == null || !headerControl.Bounds.Contains(e.X, e.Y))
 							{
 								DateTime dateTime2 = a(point);

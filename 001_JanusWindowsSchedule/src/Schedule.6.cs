@@ -83,7 +83,7 @@ namespace Janus.Windows.Schedule
                                 }
                                 else
                                 {
-                                    this.SelectRange(new DateRange(headerDate, this.selectionStart.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(headerDate, this.selectionStart.AddMinutes((double)this.minuteInterval)));
                                 }
                                 this.InvalidateSelection();
                             }
@@ -92,7 +92,7 @@ namespace Janus.Windows.Schedule
                                 this.InvalidateSelection();
                                 this.SelectRange(headerDate, headerDate.AddDays(1.0));
                                 this.selectionStart = headerDate;
-                                this.selectionFocus = headerDate;
+                                this.caretDate = headerDate;
                                 this.InvalidateSelection();
                             }
                         }
@@ -110,20 +110,20 @@ namespace Janus.Windows.Schedule
                                 this.InvalidateSelection();
                                 if (dateTime > this.selectionStart)
                                 {
-                                    this.SelectRange(new DateRange(this.selectionStart, dateTime.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(this.selectionStart, dateTime.AddMinutes((double)this.minuteInterval)));
                                 }
                                 else
                                 {
-                                    this.SelectRange(new DateRange(dateTime, this.selectionStart.AddMinutes((double)this.timeInterval)));
+                                    this.SelectRange(new DateRange(dateTime, this.selectionStart.AddMinutes((double)this.minuteInterval)));
                                 }
                                 this.InvalidateSelection();
                             }
                             else
                             {
                                 this.InvalidateSelection();
-                                this.SelectRange(dateTime, dateTime.AddMinutes((double)this.timeInterval));
+                                this.SelectRange(dateTime, dateTime.AddMinutes((double)this.minuteInterval));
                                 this.selectionStart = dateTime;
-                                this.selectionFocus = dateTime;
+                                this.caretDate = dateTime;
                                 this.InvalidateSelection();
                             }
                         }
@@ -171,7 +171,7 @@ namespace Janus.Windows.Schedule
                             this.InvalidateSelection();
                             this.SelectRange(clickedDate, clickedDate.AddDays(1.0));
                             this.selectionStart = clickedDate;
-                            this.selectionFocus = clickedDate;
+                            this.caretDate = clickedDate;
                             this.InvalidateSelection();
                         }
                     }

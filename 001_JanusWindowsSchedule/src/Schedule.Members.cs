@@ -231,6 +231,145 @@ namespace Janus.Windows.Schedule
 			this.Invalidate();
 		}
 
+		private static readonly object EventReminder = new object();
+		private static readonly object EventAppointmentsRefreshed = new object();
+		private static readonly object EventRecurrentAppointmentRemoved = new object();
+		private static readonly object EventAppointmentChanging = new object();
+		private static readonly object EventSortApplied = new object();
+		private static readonly object EventSortReseted = new object();
+
+		/// <summary>The layout key of the layout the designer keeps as the standard one.</summary>
+		internal const string DesignTimeStandardLayoutKey = "DesignTimeStandardLayout";
+
+		private DayViewHeaderArea dayViewHeaders = new DayViewHeaderArea();
+		// Set while appointments are loaded from a stream (and then whether its fields replace the Schedule's).
+		private bool adh = true;
+		private bool air;
+		// Cleared while the Schedule writes its appointments to a stream.
+		private bool adj = true;
+
+		/// <summary>Occurs when the appointments are sorted.</summary>
+		internal event EventHandler SortApplied
+		{
+			add { Events.AddHandler(EventSortApplied, value); }
+			remove { Events.RemoveHandler(EventSortApplied, value); }
+		}
+
+		/// <summary>Occurs when the appointments' sort is taken off.</summary>
+		internal event EventHandler SortReseted
+		{
+			add { Events.AddHandler(EventSortReseted, value); }
+			remove { Events.RemoveHandler(EventSortReseted, value); }
+		}
+
+		/// <summary>The date and owner headers of the day view.</summary>
+		internal DayViewHeaderArea DayViewHeaders
+		{
+			get { return this.dayViewHeaders; }
+		}
+
+		/// <summary>The appointments laid out in the view.</summary>
+		internal ArrayList VisibleAppointments
+		{
+			get { return this.visibleAppointments == null ? new ArrayList() : this.visibleAppointments; }
+		}
+
+		/// <summary>Ctrl-drag copies appointments.</summary>
+		internal bool CopyAppointments
+		{
+			get { return this.copyAppointmentWhileDragging; }
+		}
+
+		/// <summary>The first day of the week (as FirstDayOfWeek sets it) that holds a date.</summary>
+		internal DateTime FirstDay(DateTime date)
+		{
+			int offset = ((int)date.DayOfWeek - this.GetDay(this.FirstDayOfWeek) + 7) % 7;
+			return date.Date.AddDays(-offset);
+		}
+
+		/// <summary>The last day of the week that holds a date.</summary>
+		internal DateTime EndDay(DateTime date)
+		{
+			return this.FirstDay(date).AddDays(6);
+		}
+
+		/// <summary>The day of the week of a ScheduleDayOfWeek flag, as a number (Sunday 0).</summary>
+		internal int GetDay(ScheduleDayOfWeek day)
+		{
+			return (int)JNSAD.a(day);
+		}
+
+		/// <summary>The position of a day of the week in the Schedule's week.</summary>
+		internal int GetDayIndex(DayOfWeek day)
+		{
+			return ((int)day - this.GetDay(this.FirstDayOfWeek) + 7) % 7;
+		}
+
+		internal int GetDayNumber(DayOfWeek day) { return this.GetDayIndex(day); }
+
+		internal void SetDefaultCursor(Cursor cursor)
+		{
+			this.Cursor = cursor;
+		}
+
+		/// <summary>Makes an appointment the only selected one and the current one.</summary>
+		internal void SetSelectedAppointment(ScheduleAppointment appointment)
+		{
+			this.selectedAppointments.RemoveAllSilent();
+			if (appointment != null)
+				this.selectedAppointments.Add(appointment);
+			this.currentAppointment = appointment;
+		}
+
+		/// <summary>Selects a whole day.</summary>
+		internal void SetSelectedDate(DateTime date)
+		{
+			this.SelectRange(new DateRange(date.Date, date.Date.AddDays(1)));
+		}
+
+		internal void RecalcLayout()
+		{
+			this.SetLayoutChanged();
+		}
+
+		/// <summary>The working-hour ranges of the shown days are taken again on the next layout.</summary>
+		internal void BuildTimeRangeList()
+		{
+			this.hourLayoutInvalid = true;
+		}
+
+		internal Pen GetBasicLinePen()
+		{
+			return this.GetGridLinePen();
+		}
+
+		internal void SetDataSource(object dataSource)
+		{
+			this.DataSource = dataSource;
+		}
+
+		// The helper controls on the Schedule (the header area and its parts) hand their mouse,
+		// drag and key events on to the Schedule, with the mouse position in the Schedule's
+		// coordinates.
+		private MouseEventArgs ToSchedule(object sender, MouseEventArgs e)
+		{
+			Point p = this.PointToClient(((Control)sender).PointToScreen(new Point(e.X, e.Y)));
+			return new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta);
+		}
+
+		private void Shedule_DoubleClick(object sender, EventArgs e) { this.OnDoubleClick(e); }
+		private void Shedule_Click(object sender, EventArgs e) { this.OnClick(e); }
+		private void Shedule_MouseDown(object sender, MouseEventArgs e) { this.OnMouseDown(this.ToSchedule(sender, e)); }
+		private void Shedule_MouseMove(object sender, MouseEventArgs e) { this.OnMouseMove(this.ToSchedule(sender, e)); }
+		private void Shedule_MouseUp(object sender, MouseEventArgs e) { this.OnMouseUp(this.ToSchedule(sender, e)); }
+		private void Shedule_MouseLeave(object sender, EventArgs e) { this.OnMouseLeave(e); }
+		private void Shedule_DragDrop(object sender, DragEventArgs e) { this.OnDragDrop(e); }
+		private void Shedule_DragOver(object sender, DragEventArgs e) { this.OnDragOver(e); }
+		private void Shedule_DragLeave(object sender, EventArgs e) { this.OnDragLeave(e); }
+		private void Schedule_KeyPress(object sender, KeyPressEventArgs e) { this.OnKeyPress(e); }
+		private void Schedule_KeyDown(object sender, KeyEventArgs e) { this.OnKeyDown(e); }
+		private void Schedule_KeyUp(object sender, KeyEventArgs e) { this.OnKeyUp(e); }
+
 		/// <summary>The selection changed: it is painted again.</summary>
 		internal void InvalidateSelection()
 		{
