@@ -277,7 +277,7 @@ namespace Janus.Windows.TimeLine
 			    // The old data is cleaned before connecting the new source. Assigning null also
 			    // clears DataMember.
 			    this.CleanDataSource(value == null);
-				this.SetDataConnection(value, this.dataMember, false );
+				this.SetDataBinding(value, this.dataMember, false );
 				this.dataSource = value;
 
 				if (value == null)
@@ -292,7 +292,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// Unlike the DataSource setter, this passes true to force the same source and member
 			// to be read again.
-			this.SetDataConnection(this.dataSource, this.dataMember, true);
+			this.SetDataBinding(this.dataSource, this.dataMember, true);
 		}
 		/// <summary>
 		/// Enables the data binding.
@@ -301,7 +301,7 @@ namespace Janus.Windows.TimeLine
 		/// <param name="dataMember"></param>
 		public void SetDataBinding(object dataSource, string dataMember)
 		{
-			this.SetDataConnection(dataSource, new BindingMemberInfo(dataMember), true);
+			this.SetDataBinding(dataSource, new BindingMemberInfo(dataMember), true);
 			Reset();
 		}
 

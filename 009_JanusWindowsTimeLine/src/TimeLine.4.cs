@@ -737,6 +737,11 @@ namespace Janus.Windows.TimeLine
             {
                 return dataMember.BindingMember;
             }
+            set
+            {
+                // Binds the same data source under the new member.
+                SetDataBinding(this.dataSource, new BindingMemberInfo(value), false);
+            }
         }
         #endregion
     }
