@@ -28,7 +28,7 @@ namespace Janus.Windows.TimeLine
 				int hr = firstDate.Hour;
 				int mn = firstDate.Minute;
 				int sd = firstDate.Second;
-				FirstDate = new DateTime(dropDownCalendar.SelectedDate.Year, dropDownCalendar.SelectedDate.Month, dropDownCalendar.SelectedDate.Day, hr,mn,sd);
+				FirstDate = new DateTime(dropDownCalendar.CurrentDate.Year, dropDownCalendar.CurrentDate.Month, dropDownCalendar.CurrentDate.Day, hr,mn,sd);
 			}
 			// Raised whether or not the selection was cancelled; a cancel leaves FirstDate
 			// unchanged.

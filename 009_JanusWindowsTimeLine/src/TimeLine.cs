@@ -1417,9 +1417,9 @@ namespace Janus.Windows.TimeLine
                 {
                     if (this.allowEdit)
                     {
-                        if (this.dropDownCalendar.pr != null && this.dropDownCalendar.pr.tq)
+                        if (this.dropDownCalendar.monthDropDown != null && this.dropDownCalendar.monthDropDown.tq)
                         {
-                            this.dropDownCalendar.pr.UnDrop(false);
+                            this.dropDownCalendar.monthDropDown.UnDrop(false);
                         }
                         this.dropDownCalendar.UnDrop(false);
                     }
@@ -1428,7 +1428,7 @@ namespace Janus.Windows.TimeLine
                 {
                     // A true result means the calendar consumed the key, and none of the handling
                     // below runs.
-                    if (this.dropDownCalendar.a(keyData))
+                    if (this.dropDownCalendar.ProcessKey(keyData))
                     {
                         return true;
                     }
