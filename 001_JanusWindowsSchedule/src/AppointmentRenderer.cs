@@ -2002,6 +2002,18 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
+		// Before a layout the item counts as not shown; the layout shows it again where it fits.
+		internal void InvalidateViewableUpcomingAppointments()
+		{
+			this.Visible = false;
+		}
+
+		// The item was laid out again: its cached brushes are made anew on the next paint.
+		internal void AppointmentInvalidated()
+		{
+			this.DisposeBrushes();
+		}
+
 		// Opens the in-place text editor on this appointment at once, as the edit timer does.
 		internal void BeginTextEdit()
 		{

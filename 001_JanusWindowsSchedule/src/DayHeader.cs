@@ -15,6 +15,8 @@ namespace Janus.Windows.Schedule
 		private string text;
 		private int page;
 		private int row;
+		// Set by the layout: the cell lies in working hours.
+		internal bool IsWorkTime;
 
 		internal DayHeader(Rectangle bounds, string text)
 		{

@@ -420,7 +420,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// Draws an individual apppointment button in DayView, also creates cache.
 		/// </summary>
-		private AppointmentRenderer DrawDayViewAppointment(int x, int y, DayElementArea ar, ScheduleAppointment app, Font otherFont, bool measureMode)
+		private AppointmentRenderer DrawDayViewAppointment(int x, int y, DayColumn ar, ScheduleAppointment app, Font otherFont, bool measureMode)
 		{
 			bool create = false;
 
@@ -433,7 +433,7 @@ namespace Janus.Windows.Schedule
 			
 			AppointmentRenderer appDrawingArea = null;
 
-			DateTime temp = ar.a();
+			DateTime temp = ar.GetDate();
 
 			// When the item would not fit above the area's bottom edge, the area is marked instead
 			// and null is returned. The cache position is not advanced, so the slot is reused by
@@ -444,10 +444,10 @@ namespace Janus.Windows.Schedule
 				{
 					if (!measureMode)
 					{
-						DayElementArea curAppDrawingArea = ar;
-						curAppDrawingArea.a(true);
-						int index = curAppDrawingArea.c();
-						temp = ar.a().AddDays(1);
+						DayColumn curAppDrawingArea = ar;
+						curAppDrawingArea.SetHasMoreAppointments(true);
+						int index = curAppDrawingArea.GetIndex();
+						temp = ar.GetDate().AddDays(1);
 
 						// Walks forward one day at a time while the appointment still runs,
 						// marking each following area until the last index of acj. For example, an
@@ -459,14 +459,14 @@ namespace Janus.Windows.Schedule
 							{
 								index++;
 								temp = temp.AddDays(1);
-								dayColumns.a(index).a(true);
+								dayColumns[index].a(true);
 							}
 							else
 								break;
 						}
 					}
 					else
-						ar.a(true);
+						ar.SetHasMoreAppointments(true);
 				}
 				catch{}
 				return appDrawingArea;
@@ -474,7 +474,7 @@ namespace Janus.Windows.Schedule
 			// Create new appointment drawing object.
 			if (create)
 			{
-				appDrawingArea = new AppointmentRenderer(app, rowHeight, (int)this.Interval, false, view, ar.a(), this);
+				appDrawingArea = new AppointmentRenderer(app, rowHeight, (int)this.Interval, false, view, ar.GetDate(), this);
 				
 				appDrawingArea.TextFont = otherFont;
 				appDrawingArea.layoutOffset = y;
@@ -538,7 +538,7 @@ namespace Janus.Windows.Schedule
 			return appDrawingArea;
 		}
 	
-		internal void DrawDayViewAppointment(ScheduleAppointment app, System.DateTime dateOV, int locStart, int locDuration, DayElementArea ar) 
+		internal void DrawDayViewAppointment(ScheduleAppointment app, System.DateTime dateOV, int locStart, int locDuration, DayColumn ar) 
 		{
 			bool create = false;
 			
@@ -558,7 +558,7 @@ namespace Janus.Windows.Schedule
                     appDrawingArea.DayEnd = new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0);
 
                     if (IsGroupByMode())
-                        appDrawingArea.Owner = ar.a();
+                        appDrawingArea.Owner = ar.GetDate();
                     else
                         appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 
@@ -590,7 +590,7 @@ namespace Janus.Windows.Schedule
                     appDrawingArea.foreColor = Color.Empty;
 
                     if (IsGroupByMode())
-                        appDrawingArea.Owner = ar.a();
+                        appDrawingArea.Owner = ar.GetDate();
                     else
                         appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 

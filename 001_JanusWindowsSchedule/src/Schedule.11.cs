@@ -125,12 +125,12 @@ namespace Janus.Windows.Schedule
 		/// A matching conditional hour style overrides both the work-time style and the plain
 		/// style.
 		/// </summary>
-		internal ScheduleFormatStyle GetIntervalStyle(MonthArea monthArea, IntervalArea area, ScheduleFormatStyle style, ScheduleFormatStyle workTimeStyle, ScheduleAppointmentOwner owner, bool alternate)
+		internal ScheduleFormatStyle GetIntervalStyle(DayColumn monthArea, DayHeader area, ScheduleFormatStyle style, ScheduleFormatStyle workTimeStyle, ScheduleAppointmentOwner owner, bool alternate)
 		{
 			ScheduleFormatStyle conditionStyle = null;
-			if (monthArea.HourStyles != null && monthArea.HourStyles.Count > 0)
+			if (monthArea.GetHourRanges() != null && monthArea.GetHourRanges().Count > 0)
 			{
-				conditionStyle = monthArea.HourStyles.GetStyle(this.GetDayKey(area.StartDate), area.StartDate.TimeOfDay, alternate, style);
+				conditionStyle = monthArea.GetHourRanges().GetStyle(this.GetDayKey(area.GetDate()), area.GetDate().TimeOfDay, alternate, style);
 			}
 			if (conditionStyle == null)
 			{
@@ -163,7 +163,7 @@ namespace Janus.Windows.Schedule
 			return false;
 		}
 
-		private void DrawColApp(Graphics grfx, IntervalArea area, ScheduleFormatStyle mainItems, ScheduleFormatStyle alternateItems, ScheduleFormatStyle workItems, ScheduleFormatStyle alternateWorkItems, MonthArea monthArea)
+		private void DrawColApp(Graphics grfx, DayHeader area, ScheduleFormatStyle mainItems, ScheduleFormatStyle alternateItems, ScheduleFormatStyle workItems, ScheduleFormatStyle alternateWorkItems, DayColumn monthArea)
 		{
 			ScheduleAppointmentOwner owner = monthArea.Owner;
 			Brush brush = null;
@@ -175,12 +175,12 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.hourEvenOdd == HourEvenOdd.Interval)
 				{
-					if (area.IntervalIndex % 2 != 0)
+					if (area.GetRow() % 2 != 0)
 					{
 						alternate = true;
 					}
 				}
-				else if (area.StartDate.Hour % 2 != 0)
+				else if (area.GetDate().Hour % 2 != 0)
 				{
 					alternate = true;
 				}
@@ -201,7 +201,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (!this.DisplayOne || owner == this.CurrentOwner)
 				{
-					if (this.IsIntervalSelected(area.StartDate))
+					if (this.IsIntervalSelected(area.GetDate()))
 					{
 						// With focus, the selection style always applies. Without focus, Highlight
 						// keeps the selection style, HighlightInactive uses the inactive style,
@@ -357,17 +357,17 @@ namespace Janus.Windows.Schedule
 			
 			int rowTop;
 			int i;
-			IntervalArea colApp;
+			DayHeader colApp;
 			Rectangle colBounds;
 			Rectangle dirtyRect;
-			foreach (MonthArea intervalRow in this.monthAreas)
+			foreach (DayColumn intervalRow in this.monthAreas)
 			{
 				rowTop = this.intervalRowsTop + this.ClientRectangle.Top;
 				// Drawing starts at the first visible row so that scrolled-off intervals are
 				// skipped.
-				for (i = this.rowScroller.FirstVisibleRow; i < intervalRow.IntervalAreas.Count; i++)
+				for (i = this.rowScroller.FirstVisibleRow; i < intervalRow.GetRows().Count; i++)
 				{
-					colApp = intervalRow.IntervalAreas.GetArea(i);
+					colApp = intervalRow.GetRows().GetArea(i);
 					colBounds = colApp.Bounds;
 					dirtyRect = Rectangle.Intersect(clippingRegion, colBounds);
 					if (!dirtyRect.IsEmpty)
@@ -457,7 +457,7 @@ namespace Janus.Windows.Schedule
 				Brush headerBrush;
 				Pen gradientPen;
 				Rectangle headerRectangle;
-				foreach(MonthArea monthArea in this.monthAreas)
+				foreach(DayColumn monthArea in this.monthAreas)
 				{
 					monthBounds = monthArea.Bounds;
 					dirtyMonthRect = System.Drawing.Rectangle.Intersect(clippingRegion, monthBounds);
@@ -466,13 +466,13 @@ namespace Janus.Windows.Schedule
 						newStyle = new ScheduleFormatStyle(this.itemsByMonth);
 						// Even months get the alternate month style layered over the base style,
 						// so February cells differ from March cells.
-						if (monthArea.Start.Month %2 == 0)
+						if (monthArea.Date.Month %2 == 0)
 						{
 							newStyle = newStyle.CreateNewStyle(this.alternateMonthStyle );
 						}
-						if (monthArea.Start != null)
+						if (monthArea.Date != null)
 						{
-							newStyle = newStyle.CreateNewStyle(monthArea.Start);
+							newStyle = newStyle.CreateNewStyle(monthArea.Date);
 						}
                         
 						brush = newStyle.GetBackgroundBrush(monthBounds);
@@ -482,7 +482,7 @@ namespace Janus.Windows.Schedule
 							
 						grfx.DrawLine(gridPen,monthBounds.Right - 1,monthBounds.Top, monthBounds.Right - 1, monthBounds.Bottom - 1); 
 						grfx.DrawLine(gridPen,monthBounds.Left, monthBounds.Bottom - 1, monthBounds.Right - 1, monthBounds.Bottom - 1); 
-						if ( paintGradient == true && monthArea.Start == System.DateTime.Today)
+						if ( paintGradient == true && monthArea.Date == System.DateTime.Today)
 						{
 							// The header strip is dayHeaderHeight tall and inset by one pixel,
 							// with one more pixel off the width, so it stays inside the grid lines
@@ -515,13 +515,13 @@ namespace Janus.Windows.Schedule
                         
 						// Days inside the selection get the full day header. Other days show only
 						// their text, right-aligned at the top without wrapping.
-						if (this.IsValidDateForGradient(monthArea.Start))
+						if (this.IsValidDateForGradient(monthArea.Date))
 						{
 							headerRect = monthBounds;
 							headerRect.Height = this.dayHeaderHeight;
 							headerRect.Inflate(-1,-1);
 							headerRect.Width -= 1;
-							this.DrawDayHeaderItemMonth(grfx,headerRect,monthArea,monthArea.Start,strFormat);
+							this.DrawDayHeaderItemMonth(grfx,headerRect,monthArea,monthArea.Date,strFormat);
 						}
 						else
 						{
@@ -529,12 +529,12 @@ namespace Janus.Windows.Schedule
 							monthBounds.Width -=1;
 							// Inactive days use GrayText through a brush created and disposed
 							// here. Active days use the brush owned by the style.
-							if (monthArea.IsActive)
+							if (monthArea.IsInRange())
 							{
 								brushForeColor = newStyle.GetBackgroundBrush(this.ForeColor);
 								if (brushForeColor != null)
 									grfx.DrawString(
-									monthArea.DayText,
+									monthArea.GetDayText(),
 									newStyle.GetFont(this.MonthFont),
 									brushForeColor, monthBounds, strFormat);
 							}
@@ -542,7 +542,7 @@ namespace Janus.Windows.Schedule
 							{
 								brushForeColor = new SolidBrush(SystemColors.GrayText);
 								grfx.DrawString(
-									monthArea.DayText,
+									monthArea.GetDayText(),
 									newStyle.GetFont(this.MonthFont),
 									brushForeColor, monthBounds, strFormat);
 								brushForeColor.Dispose();
@@ -820,7 +820,7 @@ namespace Janus.Windows.Schedule
 							{
 								return Janus.Windows.Schedule.HitTest.Header;
 							}
-							foreach(MonthArea monthArea in this.headerControl.MonthAreas)
+							foreach(DayColumn monthArea in this.headerControl.MonthAreas)
 							{
 								if (monthArea.Bounds.Contains(x, y))
 								{
@@ -983,10 +983,10 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public TimeSpan GetTimeAt(int x, int y)
 		{
-			IntervalArea area = this.GetIntervalAreaAt(x, y);
+			DayHeader area = this.GetIntervalAreaAt(x, y);
 			if (area != null)
 			{
-                return area.StartDate.TimeOfDay;
+                return area.GetDate().TimeOfDay;
 			}
 			return TimeSpan.Zero;
 		}
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.Schedule
 				// column top, so only x decides the hit. The first column in order whose right
 				// edge exceeds x wins. With columns at 50–150 and 150–250, x = 20 gives the first
 				// column and x = 180 gives the second.
-				foreach(MonthArea colApp in this.monthAreas)
+				foreach(DayColumn colApp in this.monthAreas)
 				{
 					rect = colApp.Bounds;
 					rect.Width += rect.Left;
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.Schedule
 					if (rect.Contains(x, colApp.Bounds.Top))
 					{
 						//hit!!!
-						start = colApp.Start;
+						start = colApp.Date;
 						return start.Date;
 					}
 				}
@@ -1022,12 +1022,12 @@ namespace Janus.Windows.Schedule
 			}
 			else //month view
 			{
-				foreach(MonthArea monthArea in this.monthAreas)
+				foreach(DayColumn monthArea in this.monthAreas)
 				{
 					if (monthArea.Bounds.Contains(x,y))
 					{
 						//hit!!!
-						start = monthArea.Start;
+						start = monthArea.Date;
 						return start.Date;
 					}
 				}
@@ -1061,10 +1061,10 @@ namespace Janus.Windows.Schedule
 			return date;
 		}
 
-		internal MonthArea GetMonthAreaAt(int x, int y)
+		internal DayColumn GetMonthAreaAt(int x, int y)
 		{
 			Rectangle rect = Rectangle.Empty;
-			foreach (MonthArea monthArea in this.monthAreas)
+			foreach (DayColumn monthArea in this.monthAreas)
 			{
 				rect = monthArea.Bounds;
 				// Day view stretches each column to x = 0, as GetDateAt does.
@@ -1083,13 +1083,13 @@ namespace Janus.Windows.Schedule
 			return null;
 		}
         
-		internal IntervalArea GetIntervalAreaAt(int x, int y)
+		internal DayHeader GetIntervalAreaAt(int x, int y)
 		{
 			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{
 				Rectangle rect = Rectangle.Empty;
 
-				foreach(MonthArea colApp in this.monthAreas)
+				foreach(DayColumn colApp in this.monthAreas)
 				{
 					rect = colApp.Bounds;
 					rect.Width += rect.Left;
@@ -1097,7 +1097,7 @@ namespace Janus.Windows.Schedule
 					if (rect.Contains(x, y))
 					{
 						//hit!!!
-						foreach(IntervalArea area in colApp.IntervalAreas)
+						foreach(DayHeader area in colApp.GetRows())
 						{
 							rect = area.Bounds;
 							rect.Width += rect.Left;
@@ -1121,10 +1121,10 @@ namespace Janus.Windows.Schedule
             return null;
         }
 
-		internal ScheduleFormatStyle GetControlStyle(MonthArea monthArea)
+		internal ScheduleFormatStyle GetControlStyle(DayColumn monthArea)
 		{
 			ScheduleFormatStyle newStyle = null;
-			if (monthArea.Start.Month %2 == 0)
+			if (monthArea.Date.Month %2 == 0)
 			{
 				// Even months use the alternate month style alone as the base, not layered over
 				// itemsByMonth as in DrawGridMonth.
@@ -1134,19 +1134,19 @@ namespace Janus.Windows.Schedule
 			{
 				newStyle = new ScheduleFormatStyle(this.itemsByMonth);
 			}
-			if (monthArea.Start != null)
+			if (monthArea.Date != null)
 			{
-				newStyle = newStyle.CreateNewStyle(monthArea.Start);
+				newStyle = newStyle.CreateNewStyle(monthArea.Date);
 			}
 			return newStyle;
 		}
 
-		internal ScheduleFormatStyle GetDayHeaderStyle(MonthArea monthArea)
+		internal ScheduleFormatStyle GetDayHeaderStyle(DayColumn monthArea)
 		{
 			ScheduleFormatStyle newStyle = new ScheduleFormatStyle(this.dayHeaderMonths);
-			if (monthArea.Start != null)
+			if (monthArea.Date != null)
 			{
-				newStyle = newStyle.CreateNewStyle(monthArea.Start);
+				newStyle = newStyle.CreateNewStyle(monthArea.Date);
 			}
 			return newStyle;
 		}
@@ -1185,7 +1185,7 @@ namespace Janus.Windows.Schedule
 			this.DrawWallPaper(grfx, this.ClientRectangle, this.backColor, this.BackgroundImage, clippingRegion);
 
 			Brush brushItems;
-			foreach(MonthArea intervalRow in this.monthAreas)
+			foreach(DayColumn intervalRow in this.monthAreas)
 			{
 				Rectangle bounds = intervalRow.Bounds;
 				Rectangle dirtyBgRect = System.Drawing.Rectangle.Intersect(clippingRegion, bounds);
@@ -1197,9 +1197,9 @@ namespace Janus.Windows.Schedule
 					bounds.Height -= this.dayHeaderHeight;
 					command = new ScheduleFormatStyle(this.dayHeaderMonths);
 
-					if (intervalRow.Start != null)
+					if (intervalRow.Date != null)
 					{
-						command = command.CreateNewStyle(intervalRow.Start);
+						command = command.CreateNewStyle(intervalRow.Date);
 					}
 
 					brushItems = command.GetBackgroundBrush(bounds);

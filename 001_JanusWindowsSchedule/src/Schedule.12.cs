@@ -648,7 +648,7 @@ namespace Janus.Windows.Schedule
 			point = this.headerControl.PointToClient(point);
 			if (!this.ag())
 			{
-				foreach (DateShowingArea sda in this.headerControl.tq)
+				foreach (DayColumn sda in this.headerControl.tq)
 				{
 					if (sda.rz.Contains(point))
 					{
@@ -657,27 +657,27 @@ namespace Janus.Windows.Schedule
 							ScheduleAppointment sa = this.draggedAppointment;
 							// Resizing in the all-day area snaps to DayEndHour or DayStartHour of
 							// the hit day.
-							sa.EndTime = sda.a().AddHours(this.DayEndHour);
+							sa.EndTime = sda.GetDate().AddHours(this.DayEndHour);
 						}
 						else if (this.dragType == DragType.ResizeLeft)
 						{
 							ScheduleAppointment sa = this.draggedAppointment;
-							sa.StartTime = sda.a().AddHours(this.DayStartHour);
+							sa.StartTime = sda.GetDate().AddHours(this.DayStartHour);
 						}
-						else if (this.draggedAppointment.startTime != sda.a() || this.draggedAppointment.duration.TotalHours < 24)
+						else if (this.draggedAppointment.startTime != sda.GetDate() || this.draggedAppointment.duration.TotalHours < 24)
 						{
 							// Each dragged appointment keeps its day offset from abp, and its
 							// length in days is rounded up, so 1.5 days becomes 2. No move happens
 							// when abp already starts on the hit day and spans 24 hours or more.
 							int dif = 0;
 							int difd = 0;
-							this.dragDate = sda.a().Date;
+							this.dragDate = sda.GetDate().Date;
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
 								DateTime start = sa.startTime.Date;
 								TimeSpan ts = start.Subtract(this.draggedAppointment.startTime.Date);
 								dif = (int)ts.TotalDays;
-								DateTime date = sda.a().AddDays(dif);
+								DateTime date = sda.GetDate().AddDays(dif);
 								difd = (int)sa.duration.TotalDays;
 								if (sa.duration.TotalDays % 1 != 0)
 									difd++;
@@ -694,7 +694,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (DateShowingArea dsa in this.headerControl.tq)
+				foreach (DayColumn dsa in this.headerControl.tq)
 				{
 					if (dsa.rz.Contains(point))
 					{
@@ -707,19 +707,19 @@ namespace Janus.Windows.Schedule
 							{
 								// Resizing applies only when the hit owner holds abp's owner.
 								if (cs.a(this.draggedAppointment.Owner))
-									this.draggedAppointment.EndTime = dsa.a().AddDays(1);
+									this.draggedAppointment.EndTime = dsa.GetDate().AddDays(1);
 							}
 							else if (this.dragType == DragType.ResizeLeft)
 							{
 								if (cs.a(this.draggedAppointment.Owner))
-									this.draggedAppointment.StartTime = dsa.a();
+									this.draggedAppointment.StartTime = dsa.GetDate();
 							}
-							else if (this.draggedAppointment.startTime != dsa.a() || this.draggedAppointment.duration.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
+							else if (this.draggedAppointment.startTime != dsa.GetDate() || this.draggedAppointment.duration.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
 							{
 								int dif = 0;
 								int difd = 0;
 
-								this.dragDate = dsa.a().Date;
+								this.dragDate = dsa.GetDate().Date;
 								foreach (ScheduleAppointment sa in this.selectedAppointments)
 								{
 
@@ -728,7 +728,7 @@ namespace Janus.Windows.Schedule
 									dif = (int)ts.TotalDays;
 									sa.Owner = cs.Value;
 
-									DateTime date = dsa.a().AddDays(dif);
+									DateTime date = dsa.GetDate().AddDays(dif);
 									difd = (int)sa.duration.TotalDays;
 									if (sa.duration.TotalDays % 1 != 0)
 										difd++;
@@ -750,11 +750,11 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private DateTime GetAllDayDateAt(Point point)
 		{
-			foreach (DateShowingArea sda in this.dayColumns)
+			foreach (DayColumn sda in this.dayColumns)
 			{
-				if (sda.rz.Contains(point) && sda.b())
+				if (sda.rz.Contains(point) && sda.HasHiddenAppointments())
 				{
-					return sda.a().Date;
+					return sda.GetDate().Date;
 				}
 			}
 			// DateTime.MinValue means no date area lies at that point.
@@ -1149,13 +1149,13 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal bool IsWorkingTime(DateShowingArea difcol, DateTime date, TimeSpan unitSpan)
+		internal bool IsWorkingTime(DayColumn difcol, DateTime date, TimeSpan unitSpan)
 		{
 			DateRange dr = new DateRange(date, date.Add(unitSpan));
 			// The first ScheduleHourRange that matches the unit decides the result.
-			if (difcol.ASHRCollection != null)
+			if (difcol.GetHourRanges() != null)
 			{
-				foreach (ScheduleHourRange sbr in difcol.ASHRCollection)
+				foreach (ScheduleHourRange sbr in difcol.GetHourRanges())
 				{
 					if (DateRangeUtility.a(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
 						return sbr.a();

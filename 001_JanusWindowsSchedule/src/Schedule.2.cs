@@ -709,7 +709,7 @@ namespace Janus.Windows.Schedule
 						return;
 					#region -> Clear the viewable appointment arrays
 					this.Invalidate(true);
-					foreach (UpcomingAppointment ua in dayItems)
+					foreach (AppointmentRenderer ua in dayItems)
 					{
 						ua.Bounds = Rectangle.Empty;
 					}
@@ -960,7 +960,7 @@ namespace Janus.Windows.Schedule
 
 				try
 				{
-					foreach (UpcomingAppointment ua in dayItems)
+					foreach (AppointmentRenderer ua in dayItems)
 					{
 						ua.Bounds = Rectangle.Empty;
 						ua.InvalidateViewableUpcomingAppointments();
@@ -1012,9 +1012,9 @@ namespace Janus.Windows.Schedule
 					}
 					#endregion
 					#region HitTest every owner rectangle
-					foreach (UpcomingAppointment ua in dayItems)
+					foreach (AppointmentRenderer ua in dayItems)
 					{
-						if (ua.Date != owner.Date || !object.ReferenceEquals(ua.Owner, owner.Owner))
+						if (ua.date != owner.Date || !object.ReferenceEquals(ua.Owner, owner.Owner))
 							continue;
 						ScheduleAppointment s = ua.Appointment;
 
@@ -1056,9 +1056,9 @@ namespace Janus.Windows.Schedule
 						// AppointmentIsTop is false when the appointment begins above the header
 						// edge, that is, when its top is cut off.
 						if (s.layoutRow < headerHeight + ClientRectangle.Top)
-							ua.AppointmentIsTop = false;
+							ua.HasLeftBound = false;
 						else
-							ua.AppointmentIsTop = true;
+							ua.HasLeftBound = true;
 
 						rect = Rectangle.Intersect(BoundingArea, rect);
 
@@ -1104,7 +1104,7 @@ namespace Janus.Windows.Schedule
 				BuildTimeRangeList();
 				buttonIndex = 0;
 
-				foreach (UpcomingAppointment ua in dayItems)
+				foreach (AppointmentRenderer ua in dayItems)
 				{
 					// Bounds left of ach - 6 are cleared. Those crossing the bottom are clipped,
 					// and AppointmentIsBottom is cleared to mark the cut.
@@ -1114,13 +1114,13 @@ namespace Janus.Windows.Schedule
 						if (ua.Bounds.Bottom > BoundingArea.Bottom)
 						{
 							ua.Bounds.Height = BoundingArea.Bottom - ua.Bounds.Top;
-							ua.AppointmentIsBottom = false;
+							ua.HasRightBound = false;
 						}
 						else
 						{
-							ua.AppointmentIsBottom = true;
+							ua.HasRightBound = true;
 						}
-						ua.AppointmentIsVisible = true;
+						ua.Visible = true;
 					}
 					else
 					{
@@ -1173,7 +1173,7 @@ namespace Janus.Windows.Schedule
 		{
 			// Steps down one row plus 4 px at a time until the point no longer falls inside any
 			// appointment in aep.
-			foreach (UpcomingAppointment item in monthItems)
+			foreach (AppointmentRenderer item in monthItems)
 			{
 				if (item.Bounds.Contains(x, y))
 				{
@@ -1184,7 +1184,7 @@ namespace Janus.Windows.Schedule
 			return y;
 		}
 
-		private void AutoResizeTimeLine(UpcomingAppointment appointmentBounds, DateTime date)
+		private void AutoResizeTimeLine(AppointmentRenderer appointmentBounds, DateTime date)
 		{
 			int dayWidth = headerControl.DayWidth;
 
@@ -1232,7 +1232,7 @@ namespace Janus.Windows.Schedule
 
 					DrawAppointment(appointmentBounds, LeftLimit, HeaderDay, HasContinuedCell, totalHeaderWidth);
 
-					UpcomingAppointment nextAp = GetMutableAppointment(appointment);
+					AppointmentRenderer nextAp = GetMutableAppointment(appointment);
 					if (nextAp != null)
 						if (day.Date < dates[dates.Count - 1].Date && day.Date < appointment.EndTime.Date)
 							AutoResizeTimeLine(nextAp, day.Date.AddDays(1));
@@ -1344,7 +1344,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private int GetNewY(int x, int y)
 		{
-			foreach (UpcomingAppointment item in dayItems)
+			foreach (AppointmentRenderer item in dayItems)
 			{
 				if (item.Bounds.Contains(x, y + 1))
 				{

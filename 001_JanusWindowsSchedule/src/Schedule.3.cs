@@ -44,7 +44,7 @@ namespace Janus.Windows.Schedule
            {           	
            	// The range runs from the start of the first item to the start of the last item in
            	// acj.
-           	DateRange range = new DateRange(dayColumns[0].GetStart(), dayColumns[dayColumns.Count - 1].GetStart());
+           	DateRange range = new DateRange(dayColumns[0].GetDate(), dayColumns[dayColumns.Count - 1].GetDate());
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
            	// passes afi.
            	if(!IsResourceAware && CurrentOwner != null)

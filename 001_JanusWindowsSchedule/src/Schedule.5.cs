@@ -1172,11 +1172,11 @@ namespace Janus.Windows.Schedule
 						else
 						{
 							DayColumn jNSAA = b(point);
-							if (jNSAA == null || !jNSAA.b())
+							if (jNSAA == null || !jNSAA.HasHiddenAppointments())
 							{
 								return;
 							}
-							DateTime date = jNSAA.a().Date;
+							DateTime date = jNSAA.GetDate().Date;
 							if (date.Equals(DateTime.MinValue))
 							{
 								return;
