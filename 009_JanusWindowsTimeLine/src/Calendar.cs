@@ -713,28 +713,28 @@ namespace Janus.Windows.TimeLine
 					monthDropDown.Font = this.Font;
 					
 					// The month list starts at the first day of the pressed month.
-					monthDropDown.a((object)new DateTime(day.Year, day.Month,1));
+					monthDropDown.t_draggingObject = (object)new DateTime(day.Year, day.Month,1);
 
-					monthDropDown.tt = this.selectedFormatStyle;
+					monthDropDown.styles = this.selectedFormatStyle;
 					if ( this.CurrentVisualStyle == VisualStyle.Office2003 )
 					{
 						if (IsThemed)
 						{
 							this.helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);	
-							monthDropDown.ts = this.helper.l;		
+							monthDropDown.selectedColor = this.helper.l;		
 							this.helper.ReleaseResources();	
 							this.helper = null;		
 						}
 						else
 						{
-							monthDropDown.ts = SystemColors.ControlDark;
+							monthDropDown.selectedColor = SystemColors.ControlDark;
 						}
 					}
 					else
 					{
-						monthDropDown.ts= this.selectedFormatStyle.BackColor;
+						monthDropDown.selectedColor= this.selectedFormatStyle.BackColor;
 					}
-					monthDropDown.Drop( ptVar, rrt.Size, (DateTime) monthDropDown.b() );
+					monthDropDown.Drop( ptVar, rrt.Size, (DateTime) monthDropDown.t_draggingObject );
 					return;
 				}
 
@@ -2908,7 +2908,7 @@ namespace Janus.Windows.TimeLine
 					}
 					minDate = value.Date;
 					
-					this.monthDropDown.tl = minDate;
+					this.monthDropDown.monthLimitStart = minDate;
 					
 					DateTime lastMonth = DisplayMonth.AddMonths(1);
 
@@ -2968,7 +2968,7 @@ namespace Janus.Windows.TimeLine
 					}
 					maxDate = value.Date;
 
-					this.monthDropDown.tm = maxDate;
+					this.monthDropDown.monthLimitEnd = maxDate;
 					// The shown month is moved forward when the new lower limit lies after it.
 					if (maxDate > DisplayMonth)
 					{
@@ -3195,7 +3195,7 @@ namespace Janus.Windows.TimeLine
 
 			// The drop-down is not closed while the month list (monthDropDown) reports itself as
 			// active.
-			if (this.monthDropDown != null && this.monthDropDown.tq)
+			if (this.monthDropDown != null && this.monthDropDown.isDragging)
 			{
 				return;
 			}

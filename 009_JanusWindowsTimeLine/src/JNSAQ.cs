@@ -36,15 +36,15 @@ namespace Janus.Windows.TimeLine
 		/// <param name="month">Month shown in the middle of the list.</param>
 		internal override void Drop(Point pt, Size szHeader, DateTime month)
 		{
-			tq = true;
-			tp = szHeader.Height;
+			isDragging = true;
+			rowHeigh = szHeader.Height;
 			// The list opens three header rows above the drop point so the given month falls in
 			// the middle of seven rows; a 20 px header gives 7*20+2 = 142 px.
-			pt.Y = pt.Y - tp * 3 - 1;
+			pt.Y = pt.Y - rowHeigh * 3 - 1;
 			szHeader.Height = szHeader.Height * 7 + 2;
 			Size = szHeader;
 			// The first row shows three months before the requested month.
-			a(month.AddMonths(-3));
+			t_showingDate = month.AddMonths(-3);
 
 			// Parent
 			parenthWnd_ = NativeMethods.SetParent(Handle, IntPtr.Zero);
@@ -61,14 +61,14 @@ namespace Janus.Windows.TimeLine
 		internal override void UnDrop(bool cancel)
 		{
 			// The saved parent is restored before capture is released, and the result is passed to
-			// tk only when tk is set.
+			// calendar only when calendar is set.
 			NativeMethods.SetParent(Handle, parenthWnd_);
-			tj.Enabled = false;
+			t_timer.Enabled = false;
 			Utilities.SetCapture(this, false);
-			tq = false;
+			isDragging = false;
 
-			if (tk != null)
-				tk.a(b());
+			if (calendar != null)
+				calendar.OnValueUpdated(t_draggingObject);
 		}
 	}
 }
