@@ -1417,7 +1417,7 @@ namespace Janus.Windows.TimeLine
                 {
                     if (this.allowEdit)
                     {
-                        if (this.dropDownCalendar.monthDropDown != null && this.dropDownCalendar.monthDropDown.tq)
+                        if (this.dropDownCalendar.monthDropDown != null && this.dropDownCalendar.monthDropDown.isDragging)
                         {
                             this.dropDownCalendar.monthDropDown.UnDrop(false);
                         }
