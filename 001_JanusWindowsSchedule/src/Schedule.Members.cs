@@ -299,6 +299,12 @@ namespace Janus.Windows.Schedule
 			return (int)JNSAD.a(day);
 		}
 
+		/// <summary>The ScheduleDayOfWeek flag of a date's day.</summary>
+		internal ScheduleDayOfWeek GetDayKey(DateTime date)
+		{
+			return JNSAD.a(date.DayOfWeek);
+		}
+
 		/// <summary>The position of a day of the week in the Schedule's week.</summary>
 		internal int GetDayIndex(DayOfWeek day)
 		{

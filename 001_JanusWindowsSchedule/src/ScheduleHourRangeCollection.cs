@@ -107,6 +107,23 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
+		/// <summary>
+		/// The style of the range that holds a time of a day (its alternating style on alternate
+		/// rows) laid over the given style; null when no enabled range holds it.
+		/// </summary>
+		internal ScheduleFormatStyle GetStyle(ScheduleDayOfWeek day, TimeSpan time, bool alternate, ScheduleFormatStyle style)
+		{
+			foreach (ScheduleHourRange hourRange in this.List)
+			{
+				if (hourRange.Enabled && (hourRange.DayOfWeek & day) != 0 && hourRange.StartTime <= time && time < hourRange.EndTime)
+				{
+					ScheduleFormatStyle rangeStyle = alternate && hourRange.AlternatingFormatStyle != null ? hourRange.AlternatingFormatStyle : hourRange.FormatStyle;
+					return style == null ? rangeStyle : style.Intersect(rangeStyle);
+				}
+			}
+			return null;
+		}
+
 		protected override void OnInsertComplete(int index, object value)
 		{
 			this.Refresh();
