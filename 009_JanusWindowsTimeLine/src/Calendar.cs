@@ -105,12 +105,17 @@ namespace Janus.Windows.TimeLine
 		#endregion
 
 		/// <summary>
-		/// The drop-down calendar of a TimeLine (made by its CreateDropDownCalendar): paints
-		/// itself, keeps the auto-scroll timer of its month arrows and the month list it drops.
+		/// The drop-down calendar of a TimeLine (made by its CreateDropDownCalendar, directly or as
+		/// the JNSAP that drops itself): paints itself, keeps the auto-scroll timer of its month
+		/// arrows and the month list it drops.
 		/// </summary>
-		internal Calendar(TimeLine timeLine)
+		internal Calendar(TimeLine timeLine) : this()
 		{
 			this.timeLine = timeLine;
+		}
+
+		internal Calendar()
+		{
 			this.InitComponent();
 			base.SetStyle(ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint | ControlStyles.DoubleBuffer | ControlStyles.ResizeRedraw, true);
 			this.autoScrollTimer = new System.Windows.Forms.Timer(this.components);

@@ -59,7 +59,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// The dropped flag is set first because UnDrop and the mouse-up handler do nothing
 			// while it is false.
-			this.sc = true;
+			this.dropped = true;
 			this.owner = (JNSAC) owner;
 			l();
 			ComputeDroppedControlSize();
@@ -94,12 +94,12 @@ namespace Janus.Windows.TimeLine
 		{
 			// A second UnDrop, or one before Drop, returns here, so the owner is notified at most
 			// once per drop.
-			if (!sc)
+			if (!dropped)
 				return;
 
 			HideDropDown(cancel);
 
-			this.sc = false;
+			this.dropped = false;
 			
 			// The owner is cleared after notifying so a later close cannot reach a stale owner.
 			if (owner != null)
@@ -115,7 +115,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void HideDropDown(bool immediate)
 		{
-			this.sc = false;
+			this.dropped = false;
 
 			Hide();
 			NativeMethods.SetParent(Handle, parenthWnd_);
@@ -147,7 +147,7 @@ namespace Janus.Windows.TimeLine
 			base.OnMouseUp(e);
 
 			// Defers activation.
-			if (Visible && this.sc)
+			if (Visible && this.dropped)
 			{
 				// Each mouse-up while dropped creates a new timer; the Tick handler disposes it
 				// after one run, about 20 ms later.

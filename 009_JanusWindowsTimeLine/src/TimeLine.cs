@@ -983,7 +983,7 @@ namespace Janus.Windows.TimeLine
         #endregion
 
         /// <summary>
-        /// The UnmanagedCode assert covers only the creation of the Calendar. If that
+        /// The UnmanagedCode assert covers only the creation of the JNSAP calendar. If that
         /// creation raises SecurityException, a plain Calendar is returned instead.
         /// </summary>
         private Calendar CreateDropDownCalendar()
@@ -1018,7 +1018,7 @@ namespace Janus.Windows.TimeLine
 
         private Calendar CreateTrustedCalendar()
         {
-            return new Calendar(this);
+            return new JNSAP(this);
         }
 
         TimeLine JNSAA.TimeLine
