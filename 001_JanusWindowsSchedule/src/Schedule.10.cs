@@ -623,18 +623,18 @@ namespace Janus.Windows.Schedule
 			if (this.buttonIndex >= this.buttons.Count)
 				create = true;
 			
-			JColorFlatButton newbtn = null;
+			JNSAF newbtn = null;
 			
 			// Create or reset the switch button.
 			if (create)
 			{
-				newbtn = new JColorFlatButton(this, date, val, mode);
+				newbtn = new JNSAF(this, date, val, mode);
 				buttons.Add(newbtn);
 				this.Controls.Add(newbtn);
 			}
 			else
 			{
-				newbtn = (JColorFlatButton)buttons[buttonIndex];
+				newbtn = (JNSAF)buttons[buttonIndex];
 				if (newbtn !=  null)
 				{
 					newbtn.HiddenAppointmentsDate = date;

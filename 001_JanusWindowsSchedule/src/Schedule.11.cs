@@ -884,7 +884,7 @@ namespace Janus.Windows.Schedule
 			// view. For overlapping bounds, the first match in list order wins.
 			if (this.appointmentBoundsDay != null)
 			{
-				foreach (ScheduleAppointmentLocation app in this.appointmentBoundsDay)
+				foreach (AppointmentRenderer app in this.appointmentBoundsDay)
 				{
 					if (app.Bounds.Contains(x, y))
 					{
@@ -895,7 +895,7 @@ namespace Janus.Windows.Schedule
             
 			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView )
 			{
-				foreach(ScheduleAppointmentLocation app in this.appointmentBoundsCommon)
+				foreach(AppointmentRenderer app in this.appointmentBoundsCommon)
 				{
 					if (app.Bounds.Contains(x, y))
 					{
@@ -1305,7 +1305,7 @@ namespace Janus.Windows.Schedule
 				this.monthAreaForTooltip.Dispose();
 				this.monthAreaForTooltip = null;
 			}
-			foreach(ScheduleAppointmentLocation app in this.appointmentBoundsCommon)
+			foreach(AppointmentRenderer app in this.appointmentBoundsCommon)
 			{
 				app.Bounds = Rectangle.Empty;
 			}

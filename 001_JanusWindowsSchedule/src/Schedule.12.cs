@@ -830,7 +830,7 @@ namespace Janus.Windows.Schedule
 				point = PointToClient(point);
 				// Buttons in aeo are tested in control coordinates, and those in aep in acf
 				// coordinates.
-				foreach (ScheduleButton sb in this.dayItems)
+				foreach (AppointmentRenderer sb in this.dayItems)
 				{
 					if (sb.jz.Contains(point.X, point.Y))
 					{
@@ -838,7 +838,7 @@ namespace Janus.Windows.Schedule
 						return;
 					}
 				}
-				foreach (ScheduleButton sb in this.monthItems)
+				foreach (AppointmentRenderer sb in this.monthItems)
 				{
 					Point p = this.headerControl.PointToClient(Cursor.Position);
 					if (sb.jz.Contains(p.X, p.Y))
@@ -935,7 +935,7 @@ namespace Janus.Windows.Schedule
 							{
 								this.s();
 							}
-							ScheduleButton sb = this.a(sa);
+							AppointmentRenderer sb = this.a(sa);
 							if (sb != null)
 							{
 								this.a(sb, e.KeyChar.ToString());

@@ -254,7 +254,7 @@ namespace Janus.Windows.Schedule
 				// Everything from usedOccurrenceItems onward is released.
 				for(int i = usedOccurrenceItems; i < occurrenceItems.Count; i++)
 				{
-					AppointmentItem item = (AppointmentItem)occurrenceItems[i];
+					AppointmentRenderer item = (AppointmentRenderer)occurrenceItems[i];
 					item.ReleaseDataObjects();
 					item = null;
 					occurrenceItems.RemoveAt(i);
@@ -272,7 +272,7 @@ namespace Janus.Windows.Schedule
 			{
 				for(int i = usedExceptionComponents; i < exceptionComponents.Count; i++, i--)
 				{
-					AppointmentComponent component = (AppointmentComponent)exceptionComponents[i];
+					AppointmentRenderer component = (AppointmentRenderer)exceptionComponents[i];
 					exceptionComponents.RemoveAt(i);
 					component.Dispose();
 					component = null;
@@ -288,7 +288,7 @@ namespace Janus.Windows.Schedule
 				// item from there to the end is released.
 				for(int i = GetFloatingAppointmentsIndex(); i < appointmentItems.Count; i++, i--)
 				{
-					AppointmentItem item = (AppointmentItem)appointmentItems[i];
+					AppointmentRenderer item = (AppointmentRenderer)appointmentItems[i];
 					item.ReleaseDataObjects();
 					item = null;
 
@@ -911,7 +911,7 @@ namespace Janus.Windows.Schedule
 			// overlapping unselected ones.
 			if(view == ScheduleView.Day)
 			{
-				foreach(AppointmentItem item in appointmentItems)
+				foreach(AppointmentRenderer item in appointmentItems)
 				{
 					if(item.GetAppointment().Selected)
 						continue;
@@ -922,7 +922,7 @@ namespace Janus.Windows.Schedule
 
 					item.Draw(e.Graphics);
 				}
-				foreach(AppointmentItem item in appointmentItems)
+				foreach(AppointmentRenderer item in appointmentItems)
 				{
 					if(!item.GetAppointment().Selected)
 						continue;
@@ -937,7 +937,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach(AppointmentItem item in appointmentItems)
+				foreach(AppointmentRenderer item in appointmentItems)
 				{
 					Rectangle r = Rectangle.Intersect(e.ClipRectangle, item.Bounds);
 					if(r.IsEmpty)
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.Schedule
 		private OwnerDropDownList GetNewDropDownListBoxEx()
 		{
 
-			return new ThemedOwnerDropDownList(ThemedAreas);
+			return new OwnerDropDownList(ThemedAreas);
 		}
 
 		private void ShowOwnersDropDownList() 

@@ -324,7 +324,7 @@ namespace Janus.Windows.Schedule
 			// The popup is created and sized once. Later calls only change its date.
 			if (yx == null)
 			{
-				yx = new ScheduleViewPopUpWindow(this, date, -1, HiddenAppointmentMode.Manual);
+				yx = new JNSAF(this, date, -1, HiddenAppointmentMode.Manual);
 				Point p = Cursor.Position;
 				Graphics g = base.CreateGraphics();
 				p = PointToClient(p);
@@ -733,7 +733,7 @@ namespace Janus.Windows.Schedule
 
 						// Appointments are re-sorted for the target layout before the selected
 						// range is taken from abu.
-						ScheduleAppointmentDateComparer ds = new ScheduleAppointmentDateComparer();
+						JNSR ds = new JNSR();
 						appointments.items.Sort(ds);
 						dt = selectionRange.Start;
 						DateTime startdate = dt.Date;
@@ -775,7 +775,7 @@ namespace Janus.Windows.Schedule
 						if (currentDate > maxDate.Date)
 							this.currentDate = this.maxDate.Date;
 
-						ScheduleAppointmentTimeComparer ds2 = new ScheduleAppointmentTimeComparer();
+						JNST ds2 = new JNST();
 						appointments.items.Sort(ds2);
 
 						dt = selectionRange.Start;
@@ -920,14 +920,14 @@ namespace Janus.Windows.Schedule
 			// sorted by date.
 			if (view != ScheduleView.DayView)
 			{
-				ScheduleAppointmentTimeComparer sc = new ScheduleAppointmentTimeComparer();
+				JNST sc = new JNST();
 				dayAppointments.Sort(sc);
 			}
 			else
 			{
 				foreach (JNSY group in dayEntries)
 				{
-					ScheduleAppointmentDateComparer sc = new ScheduleAppointmentDateComparer();
+					JNSR sc = new JNSR();
 					group._Apps.Sort(sc);
 				}
 			}

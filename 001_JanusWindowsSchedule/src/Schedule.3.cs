@@ -20,7 +20,7 @@ namespace Janus.Windows.Schedule
            	headerControl._useCustomPosition = false;
            // Every element loses its selection and layout first, so elements not arranged below
            // stay hidden.
-           foreach(AppointmentElement app in monthItems)
+           foreach(AppointmentRenderer app in monthItems)
            {
            	app._selected = false;
            	app.layoutRect = Rectangle.Empty;
@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
            	return false;
            }
            
-           AppointmentElement eapp = null;
+           AppointmentRenderer eapp = null;
            
            
            if(appointmentsLayoutDirty)
@@ -54,7 +54,7 @@ namespace Janus.Windows.Schedule
            }
            else
            {
-           	AppointmentComparer comparer = new AppointmentComparer();
+           	JNSR comparer = new JNSR();
            	allDayAppointments.Sort(comparer);
            }
 

@@ -885,7 +885,7 @@ namespace Janus.Windows.Schedule
         private void SelectNextAppointment(bool isAfter)
         {
             DayColumn dayColumn = null;
-            ExactAppointmentRectangle nextAppointmentRectangle = null;
+            AppointmentRenderer nextAppointmentRectangle = null;
             DateTime start = DateTime.MinValue;
 
             // Forward scans columns from the first, backward from the last. Either way, the first
@@ -986,7 +986,7 @@ namespace Janus.Windows.Schedule
                     return true;
             }
 
-            ExactAppointmentRectangle nextAppointmentRectangle = null;
+            AppointmentRenderer nextAppointmentRectangle = null;
             DayColumn selectedDayColumn = null;
 
             if (this.IsGroupingOrganizerMode())
@@ -1145,7 +1145,7 @@ namespace Janus.Windows.Schedule
                             return true;
                     }
 
-                    ExactAppointmentRectangle nextAppointmentRectangle = this.GetExactAppointmentRectangle(this.GetAppointmentAfter(nextAppointment, isValid, DateTime.MinValue));
+                    AppointmentRenderer nextAppointmentRectangle = this.GetExactAppointmentRectangle(this.GetAppointmentAfter(nextAppointment, isValid, DateTime.MinValue));
 
 
                     if (nextAppointmentRectangle != null)

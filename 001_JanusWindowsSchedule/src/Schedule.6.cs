@@ -183,7 +183,7 @@ namespace Janus.Windows.Schedule
                 {
                     this.GetActiveBar().IsActive = false;
                 }
-                foreach (ScheduleAppointmentBar current in this.appointmentBars)
+                foreach (AppointmentRenderer current in this.appointmentBars)
                 {
                     if (current.Bounds.Contains(e.X, e.Y))
                     {
@@ -200,7 +200,7 @@ namespace Janus.Windows.Schedule
                     Rectangle bounds = this.headerControl.Bounds;
                     if (bounds.Contains(mouseDownPoint))
                     {
-                        foreach (ScheduleAppointmentBar current2 in this.headerAppointmentBars)
+                        foreach (AppointmentRenderer current2 in this.headerAppointmentBars)
                         {
                             if (current2.IsVisible && current2.Bounds.Contains(e.X, e.Y))
                             {
@@ -359,7 +359,7 @@ namespace Janus.Windows.Schedule
                 height += this.captionHeight;
             }
             int rows = 0;
-            foreach (ScheduleAppointmentBar bar in this.headerAppointmentBars)
+            foreach (AppointmentRenderer bar in this.headerAppointmentBars)
             {
                 if (bar.Bounds.Bottom >= height)
                 {
@@ -695,7 +695,7 @@ namespace Janus.Windows.Schedule
         {
             DateTimeFormatInfo currentInfo = DateTimeFormatInfo.CurrentInfo;
             bool flag = true;
-            foreach (DayCaptionHeader current in this.dayCaptions)
+            foreach (DayHeader current in this.dayCaptions)
             {
                 string text;
                 if (this.compressWeekEnds && current.GetDayOfWeek() == DayOfWeek.Saturday)
@@ -717,7 +717,7 @@ namespace Janus.Windows.Schedule
             }
             if (!flag)
             {
-                foreach (DayCaptionHeader current2 in this.dayCaptions)
+                foreach (DayHeader current2 in this.dayCaptions)
                 {
                     string text;
                     if (this.compressWeekEnds && current2.GetDayOfWeek() == DayOfWeek.Saturday)
@@ -752,7 +752,7 @@ namespace Janus.Windows.Schedule
                 {
                     rect.Width--;
                 }
-                DayCaptionHeader dayCaptionHeader = new DayCaptionHeader(rect, text);
+                DayHeader dayCaptionHeader = new DayHeader(rect, text);
                 dayCaptionHeader.SetDate(appointmentCalendarItem.GetDate());
                 SizeF sizeF = graphics.MeasureString(text, this.GetViewFont(scheduleFormatStyle), 0);
                 int width = (int)sizeF.Width;
@@ -764,7 +764,7 @@ namespace Janus.Windows.Schedule
             }
             if (this.dateCaptionFormat != "")
             {
-                foreach (DayCaptionHeader current2 in this.dayCaptions)
+                foreach (DayHeader current2 in this.dayCaptions)
                 {
                     DateTime dateTime = current2.GetDate();
                     dateTime = dateTime.Date;
@@ -776,7 +776,7 @@ namespace Janus.Windows.Schedule
             {
                 if (!flag)
                 {
-                    foreach (DayCaptionHeader current3 in this.dayCaptions)
+                    foreach (DayHeader current3 in this.dayCaptions)
                     {
                         DateTime dateTime = current3.GetDate();
                         dateTime = dateTime.Date;
@@ -870,7 +870,7 @@ namespace Janus.Windows.Schedule
             int num10 = 1;
 
             int num12 = base.ClientRectangle.Left;
-            this.dayCaptions = new DayCaptionHeaderCollection();
+            this.dayCaptions = new DayHeaderCollection();
             this.layoutBounds = base.ClientRectangle;
             foreach (DateTime current in this.dates) {
                 // num10 counts finished columns. Once one column is done, the next column's width
@@ -1166,13 +1166,13 @@ namespace Janus.Windows.Schedule
             set {
                 if (this.allowAppointmentDrag != value) {
                     this.allowAppointmentDrag = value;
-                    foreach (ScheduleAppointmentBar bar in this.appointmentBars) {
+                    foreach (AppointmentRenderer bar in this.appointmentBars) {
                         bar.SetAllowDrag(value);
                     }
                     // Header bars exist only in day view, so only there do they receive the new
                     // setting.
                     if (this.view == ScheduleView.DayView) {
-                        foreach (ScheduleAppointmentBar bar in this.headerAppointmentBars) {
+                        foreach (AppointmentRenderer bar in this.headerAppointmentBars) {
                             bar.SetAllowDrag(value);
                         }
                         return;
@@ -1192,11 +1192,11 @@ namespace Janus.Windows.Schedule
             set {
                 if (this.allowEdit != value) {
                     this.allowEdit = value;
-                    foreach (ScheduleAppointmentBar bar in this.appointmentBars) {
+                    foreach (AppointmentRenderer bar in this.appointmentBars) {
                         bar.SetAllowEdit(value);
                     }
                     if (this.view == ScheduleView.DayView) {
-                        foreach (ScheduleAppointmentBar bar in this.headerAppointmentBars) {
+                        foreach (AppointmentRenderer bar in this.headerAppointmentBars) {
                             bar.SetAllowEdit(value);
                         }
                         return;

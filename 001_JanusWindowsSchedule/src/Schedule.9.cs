@@ -123,7 +123,7 @@ namespace Janus.Windows.Schedule
                     // bar.
                     if (allowEdit && currentAppointment != null)
                     {
-                        ScheduleRowBar row = GetRowBarByAppointment(currentAppointment);
+                        AppointmentRenderer row = GetRowBarByAppointment(currentAppointment);
                         if (row != null)
                         {
                             InitAppointmentTextEdit(row, currentAppointment.Text);

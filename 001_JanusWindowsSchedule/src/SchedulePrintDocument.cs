@@ -2092,7 +2092,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 
-				AppointmentDayEntry sdp = schedule.AppointmentEntries.GetEntryForDate(day.GetDate(), day.GetDate());
+				JNSY sdp = schedule.AppointmentEntries.GetEntryForDate(day.GetDate(), day.GetDate());
 				if(sdp != null)
 					appsList = sdp.GetAppointments();
 				else
