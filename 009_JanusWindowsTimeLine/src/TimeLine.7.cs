@@ -350,7 +350,7 @@ namespace Janus.Windows.TimeLine
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
-					tierRenderer.a(ass); 
+					tierRenderer.Add(ass); 
 
 					if (schim.Children != null)
 					{
@@ -720,7 +720,7 @@ namespace Janus.Windows.TimeLine
 						record2.d(Dn.a());
 						record2.a(leftCoordinate);
 						record2.d(Dn.a());
-						tierRenderer.a(jZw);
+						tierRenderer.Add(jZw);
 					}
 				}
 			}
@@ -731,7 +731,7 @@ namespace Janus.Windows.TimeLine
 				Rectangle groupRowHeaderRectangle;
 				int count;
 				RowInfo TgroupRow1;
-				TgroupRow = tierRenderer.a(numRowsBeforeUpdate);
+				TgroupRow = tierRenderer[numRowsBeforeUpdate];
 
 				// Calculate the dimensions of the rectangle to draw around this
 				width = RowHeaderWidth;
@@ -748,7 +748,7 @@ namespace Janus.Windows.TimeLine
 				// Rectangle.Empty, so the header is drawn once across them all.
 				for (count = numRowsBeforeUpdate + 1; count < tierRenderer.Count; ++count)
 				{
-					TgroupRow1 = tierRenderer.a(count);
+					TgroupRow1 = tierRenderer[count];
 					TgroupRow1.GroupRowHeaderRectangle = Rectangle.Empty;
 				}
 			}
@@ -1214,23 +1214,23 @@ namespace Janus.Windows.TimeLine
 				if (rectangle1.X < num3)
 				{
 					int num4 = num3 - rectangle1.X;
-					itemEditor.it = false;
+					itemEditor.showLeftBorder = false;
 					rectangle1.Width -= num4;
 					rectangle1.X = num3;
 				}
 				else
 				{
-					itemEditor.it = true;
+					itemEditor.showLeftBorder = true;
 				}
 				if (rectangle1.Right > ClientRectangle.Right)
 				{
 					int num5 = rectangle1.Right - ClientRectangle.Right;
-					itemEditor.iu = false;
+					itemEditor.showRightBorder = false;
 					rectangle1.Width -= num5;
 				}
 				else
 				{
-					itemEditor.iu = true;
+					itemEditor.showRightBorder = true;
 				}
 				itemEditor.Bounds = rectangle1;
 			}

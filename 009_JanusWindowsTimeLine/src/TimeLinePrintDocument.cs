@@ -863,7 +863,7 @@ namespace Janus.Windows.TimeLine
                 Janus.Windows.TimeLine.Internal.RowInfo groupRow;
                 groupRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Group, node, parent);
                 groupRow.GroupIndex = nodes.Group.Index;
-                rows.a(groupRow);
+                rows.Add(groupRow);
                 if (node.a() != null)
                 {
                     AddGroupRows(g, node.Children, groupRow);
@@ -1079,14 +1079,14 @@ namespace Janus.Windows.TimeLine
                         item.d(newLane.a());
                         item.a(position);
                         item.d(newLane.a());
-                        rows.a(newRow);
+                        rows.Add(newRow);
                     }
                 }
             }
             RowInfo headerRow;
             if (hasRowHeaders)
             {
-                headerRow = rows.a(firstRowIndex);
+                headerRow = rows[firstRowIndex];
                 int headerWidth = timeLine.RowHeaderWidth;
                 int headerLeft = printBounds.Left + timeLine.GroupIndent * level - 1;
                 // The row header spans every record row added under this parent, with the shared
@@ -1096,7 +1096,7 @@ namespace Janus.Windows.TimeLine
                 for (int index = firstRowIndex + 1; index < rows.Count; index++)
                 {
                     Janus.Windows.TimeLine.Internal.RowInfo row;
-                    row = rows.a(index);
+                    row = rows[index];
                     // Only the first row carries the header bounds. The others are emptied so the
                     // header is painted once.
                     row.GroupRowHeaderRectangle = System.Drawing.Rectangle.Empty;
