@@ -637,9 +637,9 @@ namespace Janus.Windows.Schedule
 				newbtn = (JNSAF)buttons[buttonIndex];
 				if (newbtn !=  null)
 				{
-					newbtn.HiddenAppointmentsDate = date;
+					newbtn.date = date;
 					newbtn.a(val);
-					newbtn.HiddenAppMode = mode;
+					newbtn.mode = mode;
 				}
 				else
 					return;

@@ -832,18 +832,18 @@ namespace Janus.Windows.Schedule
 				// coordinates.
 				foreach (AppointmentRenderer sb in this.dayItems)
 				{
-					if (sb.jz.Contains(point.X, point.Y))
+					if (sb.Bounds.Contains(point.X, point.Y))
 					{
-						sb.a(e);
+						sb.OnDoubleClick(e);
 						return;
 					}
 				}
 				foreach (AppointmentRenderer sb in this.monthItems)
 				{
 					Point p = this.headerControl.PointToClient(Cursor.Position);
-					if (sb.jz.Contains(p.X, p.Y))
+					if (sb.Bounds.Contains(p.X, p.Y))
 					{
-						sb.a(e);
+						sb.OnDoubleClick(e);
 						return;
 					}
 				}

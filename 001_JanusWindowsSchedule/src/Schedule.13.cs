@@ -274,7 +274,7 @@ namespace Janus.Windows.Schedule
 				{
 					AppointmentRenderer component = (AppointmentRenderer)exceptionComponents[i];
 					exceptionComponents.RemoveAt(i);
-					component.Dispose();
+					component.DisposeToolTip();
 					component = null;
 				}
 			}
@@ -913,7 +913,7 @@ namespace Janus.Windows.Schedule
 			{
 				foreach(AppointmentRenderer item in appointmentItems)
 				{
-					if(item.GetAppointment().Selected)
+					if(item.Appointment.Selected)
 						continue;
 
 					Rectangle r = Rectangle.Intersect(e.ClipRectangle, item.Bounds);
@@ -924,7 +924,7 @@ namespace Janus.Windows.Schedule
 				}
 				foreach(AppointmentRenderer item in appointmentItems)
 				{
-					if(!item.GetAppointment().Selected)
+					if(!item.Appointment.Selected)
 						continue;
 
 					Rectangle r = Rectangle.Intersect(e.ClipRectangle, item.Bounds);
@@ -1026,7 +1026,7 @@ namespace Janus.Windows.Schedule
 			if (ownerDropDown == null)
 			{
 				ownerDropDown = GetNewDropDownListBox();
-				ownerDropDown.ParentSchedule = this;
+				ownerDropDown.schedule = this;
 				ownerDropDown.Visible = false;
 				
 				this.Controls.Add(ownerDropDown);
@@ -1088,8 +1088,8 @@ namespace Janus.Windows.Schedule
 			ownerDropDown.BackColor = SystemColors.Menu;
 			ownerDropDown.ForeColor = SystemColors.MenuText;
 
-			ownerDropDown.SetOwnerSelected(CurrentOwner);
-			ownerDropDown.ListStyle = ownerListStyle;
+			ownerDropDown.SelectedOwner = CurrentOwner;
+			ownerDropDown.formatStyle = ownerListStyle;
 
 			Rectangle r = new Rectangle(pos, dropDownSize);
 			ShowDropDown(r, true);
@@ -1158,8 +1158,8 @@ namespace Janus.Windows.Schedule
 			if (!canceled)
 			{
 				// The chosen owner is read before the list is disposed below.
-				if (ownerDropDown.GetSelectedOwner() != null)
-					CurrentOwner = ownerDropDown.GetSelectedOwner();
+				if (ownerDropDown.SelectedOwner != null)
+					CurrentOwner = ownerDropDown.SelectedOwner;
 			}
 
 			if (ownerDropDown != null)

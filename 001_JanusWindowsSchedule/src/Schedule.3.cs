@@ -22,8 +22,8 @@ namespace Janus.Windows.Schedule
            // stay hidden.
            foreach(AppointmentRenderer app in monthItems)
            {
-           	app._selected = false;
-           	app.layoutRect = Rectangle.Empty;
+           	app.IsSelected = false;
+           	app.Bounds = Rectangle.Empty;
            	app.UpdateHitTest();           			           	
            }
            
@@ -69,8 +69,8 @@ namespace Janus.Windows.Schedule
 	           		Arrange(eapp);
 	           		// Appointments whose left edge lies before ach or past the client area are
 	           		// hidden.
-	           		if(eapp.layoutRect.Left < dayAreaLeft || eapp.layoutRect.Left > ClientRectangle.Right)
-           				eapp.layoutRect = Rectangle.Empty;
+	           		if(eapp.Bounds.Left < dayAreaLeft || eapp.Bounds.Left > ClientRectangle.Right)
+           				eapp.Bounds = Rectangle.Empty;
 	           		
            			if(headerControl != null)	           		
    						headerControl.Invalidate();

@@ -911,14 +911,14 @@ namespace Janus.Windows.Schedule
                     if (nextAppointmentRectangle != null)
                     {
                         if (this.agu)
-                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                         // The selection starts no earlier than the column's date. For example, an
                         // appointment from 22:00 the day before, shown in this column, gives a
                         // selection at 00:00 lasting yy minutes.
                         start = dayColumn.GetDate();
-                        if (nextAppointmentRectangle.GetAppointment().StartTime > start)
-                            start = nextAppointmentRectangle.GetAppointment().StartTime;
+                        if (nextAppointmentRectangle.Appointment.StartTime > start)
+                            start = nextAppointmentRectangle.Appointment.StartTime;
 
                         this.SetSelectionDateRange(start, start.AddMinutes(this.minuteInterval));
                         break;
@@ -942,11 +942,11 @@ namespace Janus.Windows.Schedule
                     if (nextAppointmentRectangle != null)
                     {
                         if (this.agu)
-                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+                            this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                         start = dayColumn.GetDate();
-                        if (nextAppointmentRectangle.GetAppointment().StartTime > start)
-                            start = nextAppointmentRectangle.GetAppointment().StartTime;
+                        if (nextAppointmentRectangle.Appointment.StartTime > start)
+                            start = nextAppointmentRectangle.Appointment.StartTime;
 
                         this.SetSelectionDateRange(start, start.AddMinutes(this.minuteInterval));
                         break;
@@ -1051,7 +1051,7 @@ namespace Janus.Windows.Schedule
                         {
 
                             if (this.agu)
-                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                             break;
                         }
@@ -1077,7 +1077,7 @@ namespace Janus.Windows.Schedule
                         if (nextAppointmentRectangle != null)
                         {
                             if (this.agu)
-                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.GetAppointment().Owner);
+                                this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                             break;
                         }
@@ -1088,7 +1088,7 @@ namespace Janus.Windows.Schedule
             if (nextAppointmentRectangle != null)
             {
                 this.selectedAppointments.Reset();
-                ScheduleAppointment newTaskRef = nextAppointmentRectangle.GetAppointment();
+                ScheduleAppointment newTaskRef = nextAppointmentRectangle.Appointment;
                 this.currentAppointment = newTaskRef;
                 newTaskRef.Selected = true;
                 // Appointments longer than a day are brought into view by their column rather than
@@ -1151,14 +1151,14 @@ namespace Janus.Windows.Schedule
                     if (nextAppointmentRectangle != null)
                     {
                         this.selectedAppointments.Reset();
-                        this.currentAppointment = nextAppointmentRectangle.GetAppointment();
-                        nextAppointmentRectangle.GetAppointment().Selected = true;
+                        this.currentAppointment = nextAppointmentRectangle.Appointment;
+                        nextAppointmentRectangle.Appointment.Selected = true;
                         // The editor opens only when act is set; selecting and scrolling happen
                         // either way.
                         if (this.allowEdit)
-                            this.InitializeAppointmentEditing(nextAppointmentRectangle, nextAppointmentRectangle.GetAppointment().Text);
+                            this.InitializeAppointmentEditing(nextAppointmentRectangle, nextAppointmentRectangle.Appointment.Text);
 
-                        EnsureVisible(nextAppointmentRectangle.GetAppointment().StartTime);
+                        EnsureVisible(nextAppointmentRectangle.Appointment.StartTime);
                         return true;
                     }
                     else

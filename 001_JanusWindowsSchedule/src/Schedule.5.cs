@@ -1284,7 +1284,7 @@ namespace Janus.Windows.Schedule
 		private void a(System.Drawing.Rectangle bounds, bool activate)
 		{
 			dialogKeysMode = true;
-			ownerDropDown.a(CurrentOwner);
+			ownerDropDown.SelectedOwner = CurrentOwner;
 			// When the list would be taller than Height minus afu.Height, it is cut to whole rows
 			// of aar and then gets 2 * gv added. For example, 300 - 40 = 260, 260 - 260 % 18 =
 			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for agw.b.
@@ -1295,7 +1295,7 @@ namespace Janus.Windows.Schedule
 				bounds.Height += gv * 2;
 				((ScrollableBase)ownerDropDown).a(true);
 				int num = bounds.Height / rowHeight;
-				ownerDropDown.b(0, visibleOwners.Count - 1, num, 0);
+				ownerDropDown.SetVScrollValues(0, visibleOwners.Count - 1, num, 0);
 			}
 			else
 			{

@@ -187,9 +187,9 @@ namespace Janus.Windows.Schedule
                 {
                     if (current.Bounds.Contains(e.X, e.Y))
                     {
-                        this.SetSelectedAppointment(current.GetAppointment());
-                        this.SetSelectedDate(current.Date.Date);
-                        current.HandleMouseDown(e);
+                        this.SetSelectedAppointment(current.Appointment);
+                        this.SetSelectedDate(current.date.Date);
+                        current.OnMouseDown(e);
                         flag = false;
                         this.captureCursor = false;
                         break;
@@ -202,11 +202,11 @@ namespace Janus.Windows.Schedule
                     {
                         foreach (AppointmentRenderer current2 in this.headerAppointmentBars)
                         {
-                            if (current2.IsVisible && current2.Bounds.Contains(e.X, e.Y))
+                            if (current2.Visible && current2.Bounds.Contains(e.X, e.Y))
                             {
-                                this.SetSelectedAppointment(current2.GetAppointment());
-                                this.SetSelectedDate(current2.Date.Date);
-                                current2.HandleMouseDown(e);
+                                this.SetSelectedAppointment(current2.Appointment);
+                                this.SetSelectedDate(current2.date.Date);
+                                current2.OnMouseDown(e);
                                 flag = false;
                                 break;
                             }
@@ -1167,13 +1167,13 @@ namespace Janus.Windows.Schedule
                 if (this.allowAppointmentDrag != value) {
                     this.allowAppointmentDrag = value;
                     foreach (AppointmentRenderer bar in this.appointmentBars) {
-                        bar.SetAllowDrag(value);
+                        bar.AllowDrag = value;
                     }
                     // Header bars exist only in day view, so only there do they receive the new
                     // setting.
                     if (this.view == ScheduleView.DayView) {
                         foreach (AppointmentRenderer bar in this.headerAppointmentBars) {
-                            bar.SetAllowDrag(value);
+                            bar.AllowDrag = value;
                         }
                         return;
                     }
@@ -1193,11 +1193,11 @@ namespace Janus.Windows.Schedule
                 if (this.allowEdit != value) {
                     this.allowEdit = value;
                     foreach (AppointmentRenderer bar in this.appointmentBars) {
-                        bar.SetAllowEdit(value);
+                        bar.AllowEdit = value;
                     }
                     if (this.view == ScheduleView.DayView) {
                         foreach (AppointmentRenderer bar in this.headerAppointmentBars) {
-                            bar.SetAllowEdit(value);
+                            bar.AllowEdit = value;
                         }
                         return;
                     }

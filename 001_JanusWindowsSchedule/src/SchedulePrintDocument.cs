@@ -2094,7 +2094,7 @@ namespace Janus.Windows.Schedule
 
 				JNSY sdp = schedule.AppointmentEntries.GetEntryForDate(day.GetDate(), day.GetDate());
 				if(sdp != null)
-					appsList = sdp.GetAppointments();
+					appsList = sdp._Apps;
 				else
 					appsList = new ArrayList();
 
