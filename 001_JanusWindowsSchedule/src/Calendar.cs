@@ -4144,7 +4144,7 @@ namespace Janus.Windows.Schedule
 				return true;
 			if (this.schedule.CurrentOwner != null)
 			{
-				if (this.schedule.CurrentOwner.Matches(owner))
+				if (this.schedule.CurrentOwner.IsValueEqual(owner))
 					return true;
 				return false;
 			}

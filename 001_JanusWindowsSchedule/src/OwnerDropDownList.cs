@@ -117,7 +117,7 @@ namespace Janus.Windows.Schedule
         }
         return;
       }
-      else if (point.Y >= this.Height - this.itemHeight && scheduleAppointmentOwner.b < this.items.Count - 1)
+      else if (point.Y >= this.Height - this.itemHeight && scheduleAppointmentOwner.Index < this.items.Count - 1)
       {
         if (this.scrollTimer == null)
         {
@@ -385,13 +385,13 @@ namespace Janus.Windows.Schedule
         case Keys.Up:
           if (this.selectedOwner != null)
           {
-            if (this.selectedOwner.b <= 0)
+            if (this.selectedOwner.Index <= 0)
               break;
-            this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.b - 1];
+            this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.Index - 1];
             // Moving up scrolls only when the new selection is above the top visible row.
             if (this.verticalScroll.Visible && this.topIndex > this.selectedOwner.Index)
             {
-              this.verticalScroll.Value = this.selectedOwner.b;
+              this.verticalScroll.Value = this.selectedOwner.Index;
               break;
             }
             break;
@@ -403,15 +403,15 @@ namespace Janus.Windows.Schedule
         case Keys.Down:
           if (this.selectedOwner != null)
           {
-            if (this.selectedOwner.b >= this.items.Count - 1)
+            if (this.selectedOwner.Index >= this.items.Count - 1)
               break;
             // Number of whole rows that fit; with Height 100 and itemHeight 20 that is 5, so
             // moving to item 7 from topIndex 2 scrolls to 7 - 5 + 1 = 3.
             int num = this.Height / this.itemHeight;
-            this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.b + 1];
-            if (!this.verticalScroll.Visible || this.topIndex + num > this.selectedOwner.b)
+            this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.Index + 1];
+            if (!this.verticalScroll.Visible || this.topIndex + num > this.selectedOwner.Index)
               break;
-            this.verticalScroll.Value = this.selectedOwner.b - num + 1;
+            this.verticalScroll.Value = this.selectedOwner.Index - num + 1;
             break;
           }
           // With nothing selected, Down selects the first item and Up selects the last.

@@ -464,7 +464,7 @@ namespace Janus.Windows.Schedule
 								sa.customObject = lastOwner;
 								sa.Owner = csa.Value;
 							}
-							if (!csa.a(sa.customObject))
+							if (!csa.IsValueEqual(sa.customObject))
 							{
 								appointmentsLayoutDirty = true;
 							}
@@ -706,15 +706,15 @@ namespace Janus.Windows.Schedule
 							if (this.dragType == DragType.ResizeRight)
 							{
 								// Resizing applies only when the hit owner holds abp's owner.
-								if (cs.a(this.draggedAppointment.Owner))
+								if (cs.IsValueEqual(this.draggedAppointment.Owner))
 									this.draggedAppointment.EndTime = dsa.GetDate().AddDays(1);
 							}
 							else if (this.dragType == DragType.ResizeLeft)
 							{
-								if (cs.a(this.draggedAppointment.Owner))
+								if (cs.IsValueEqual(this.draggedAppointment.Owner))
 									this.draggedAppointment.StartTime = dsa.GetDate();
 							}
-							else if (this.draggedAppointment.startTime != dsa.GetDate() || this.draggedAppointment.duration.TotalHours < 24 || !cs.a(this.draggedAppointment.Owner))
+							else if (this.draggedAppointment.startTime != dsa.GetDate() || this.draggedAppointment.duration.TotalHours < 24 || !cs.IsValueEqual(this.draggedAppointment.Owner))
 							{
 								int dif = 0;
 								int difd = 0;
@@ -1191,7 +1191,7 @@ namespace Janus.Windows.Schedule
 					TimeSpan NewTimeSpan = new TimeSpan(0, this.minuteInterval, 0);
 					if (this.dragType == DragType.ResizeLeft)
 					{
-						if (this.ag() && csa != null && !csa.a(this.draggedAppointment.Owner))
+						if (this.ag() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
 						{
 							return;
 						}
@@ -1215,7 +1215,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (this.dragType == DragType.ResizeRight)
 					{
-						if (this.ag() && csa != null && !csa.a(this.draggedAppointment.Owner))
+						if (this.ag() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
 						{
 							return;
 						}

@@ -138,7 +138,7 @@ namespace Janus.Windows.Schedule
 			// appointment stays at its last valid position.
 			if (owner != null && (allowAppointmentDrag & AllowAppointmentDrag.OwnerChange) != AllowAppointmentDrag.OwnerChange)
 			{
-				if (! owner.IsSameOwner(currentAppointment.Owner))
+				if (! owner.IsValueEqual(currentAppointment.Owner))
 				{
 					return;
 				}

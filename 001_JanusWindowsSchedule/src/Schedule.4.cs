@@ -88,7 +88,7 @@ namespace Janus.Windows.Schedule
         private ScheduleAppointmentOwner GetOwnerInternal(object value)
         {
             foreach (ScheduleAppointmentOwner owner in visibleOwners)
-                if (owner.ReferencesValueOrOrganizer(value))
+                if (owner.IsValueEqual(value))
                     return owner;
             return null;
         }

@@ -668,7 +668,7 @@ namespace Janus.Windows.Schedule
 					{
 						selectedAppointments.a();
 					}
-					else if (ag() && CurrentOwner != null && !CurrentOwner.a(appointment.Owner))
+					else if (ag() && CurrentOwner != null && !CurrentOwner.IsValueEqual(appointment.Owner))
 					{
 						selectedAppointments.a();
 					}

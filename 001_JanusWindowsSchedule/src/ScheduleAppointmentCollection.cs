@@ -577,7 +577,7 @@ namespace Janus.Windows.Schedule
 				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime <= daterange.End)
 				{
 					scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
-					if (scheduleappointmentowner != null && scheduleappointmentowner.a(obj))
+					if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
 					{
 						arraylist.Add(scheduleappointment);
 					}
@@ -600,7 +600,7 @@ namespace Janus.Windows.Schedule
 						if (schedule.aad && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
 						{
 							scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
-							if (scheduleappointmentowner != null && scheduleappointmentowner.a(obj))
+							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
 							{
 								flag = true;
 								if (schedule != null && this.Schedule.j(scheduleappointment3))

@@ -2047,7 +2047,7 @@ namespace Janus.Windows.Schedule
 				TimeSpan ts;
 				foreach(ScheduleAppointment app in schedule.VisibleAppointments)
 				{
-					if(day.GetOwner().IsMyAppointment(app.Owner) == false)
+					if(day.GetOwner().IsValueEqual(app.Owner) == false)
 						break;
 					currentTime = app.StartTime;
 					if(currentTime.Date > day.GetDate() || currentEnd.Date > day.GetDate())
@@ -2100,7 +2100,7 @@ namespace Janus.Windows.Schedule
 
 				foreach(ScheduleAppointment app in appsList)
 				{
-					if(day.GetOwner().IsMyAppointment(app.Owner) == false)
+					if(day.GetOwner().IsValueEqual(app.Owner) == false)
 						break;
 					currentTime = app.StartTime;
 					if(currentTime.Date > day.GetDate() || currentEnd.Date > day.GetDate())
@@ -2342,7 +2342,7 @@ namespace Janus.Windows.Schedule
 			{
 				if(this.DayViewPrintMode != DayViewPrintMode.PagePerDay || limitDay == null || day == limitDay)
 				{
-					if(day.GetOwner().IsMyAppointment(app.Owner))
+					if(day.GetOwner().IsValueEqual(app.Owner))
 					{
 						date = day.GetDate();
 						if(date == app.StartTime.Date)
@@ -2951,7 +2951,7 @@ namespace Janus.Windows.Schedule
 			{
 				if(app.Duration.TotalHours >= 24)
 				{
-					if(!schedule.GroupsByOwner() || day == null || day.GetOwner().IsMyAppointment(app.Owner))
+					if(!schedule.GroupsByOwner() || day == null || day.GetOwner().IsValueEqual(app.Owner))
 					{
 						if(day != null)
 						{

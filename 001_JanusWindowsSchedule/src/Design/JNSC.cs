@@ -132,7 +132,7 @@ namespace Janus.Windows.Schedule.Design
 		private void NewAppointmentOwner()
 		{
 			ScheduleAppointmentOwner obj = new ScheduleAppointmentOwner();
-			obj.Collection = (ScheduleAppointmentOwnerCollection)Collection;
+			obj.owners = (ScheduleAppointmentOwnerCollection)Collection;
 			obj.Key = GetUniqueKey(typeof(ScheduleAppointmentOwner), "Owner", 1);
 			NewObject(obj);
 		}
@@ -409,7 +409,7 @@ namespace Janus.Windows.Schedule.Design
 			ScheduleAppointmentOwner[] items = new ScheduleAppointmentOwner[objects.Count];
 			objects.CopyTo(items);
 			foreach (ScheduleAppointmentOwner item in items)
-				item.Collection = null;
+				item.owners = null;
 			coll.AddRange(items);
 
 			return true;
