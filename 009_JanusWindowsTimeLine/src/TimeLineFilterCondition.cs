@@ -1258,7 +1258,7 @@ namespace Janus.Windows.TimeLine
             {
                 throw new ArgumentException();
             }
-            this.AddCondition(Janus.Windows.TimeLine.Internal.Common.Convert(logicalOperator), (TimeLineFilterCondition)condition);
+            this.AddCondition(Janus.Windows.TimeLine.Internal.EnumConverter.Convert(logicalOperator), (TimeLineFilterCondition)condition);
         }
 
         /// <summary>
@@ -1276,11 +1276,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return Janus.Windows.TimeLine.Internal.Common.Convert(this.conditionOperator);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.conditionOperator);
             }
             set
             {
-                this.ConditionOperator = Janus.Windows.TimeLine.Internal.Common.Convert(value);
+                this.ConditionOperator = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 
@@ -1360,11 +1360,11 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return Janus.Windows.TimeLine.Internal.Common.Convert(this.logicalOperator);
+                return Janus.Windows.TimeLine.Internal.EnumConverter.Convert(this.logicalOperator);
             }
             set
             {
-                this.LogicalOperator = Janus.Windows.TimeLine.Internal.Common.Convert(value);
+                this.LogicalOperator = Janus.Windows.TimeLine.Internal.EnumConverter.Convert(value);
             }
         }
 

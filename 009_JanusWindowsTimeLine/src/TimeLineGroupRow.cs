@@ -345,8 +345,8 @@ namespace Janus.Windows.TimeLine
 					return cnt;
 				case AggregateFunction.Max:
 
-					// Max and Min compare raw values with the shared Comparer, so mixed value
-					// types depend on that comparer. Null values are ignored, and the result is
+					// Max and Min compare raw values with Utilities.Compare, so mixed value
+					// types depend on that compare. Null values are ignored, and the result is
 					// null when every value is null or filtered out.
 					object currentMax = null;
 
@@ -365,7 +365,7 @@ namespace Janus.Windows.TimeLine
 								else
 								{
 									// Compare!
-									if (Janus.Windows.Common.Comparer.Compare(currentMax, val, null) < 0)
+									if (Utilities.Compare(currentMax, val, null) < 0)
 										currentMax = val;
 								}
 							}
@@ -392,7 +392,7 @@ namespace Janus.Windows.TimeLine
 								else
 								{
 									// Compare!
-									if (Janus.Windows.Common.Comparer.Compare(currentMin, val, null) > 0)
+									if (Utilities.Compare(currentMin, val, null) > 0)
 										currentMin = val;
 								}
 							}

@@ -172,7 +172,7 @@ namespace Janus.Windows.TimeLine
 				if (imagePropertyDescriptor != null)
 				{
 					object imageValue = imagePropertyDescriptor.GetValue(objListItem);
-					if (!Janus.Common.Helpers.IsNull(imageValue))
+					if (!Utilities.IsNull(imageValue))
 					{                                
 						// A byte array is decoded as encoded image data; data that cannot be
 						// decoded leaves the entry without an image instead of failing the whole
@@ -335,7 +335,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// Returns the first match in list order, so with duplicate values later items
 					// are never found here.
-					if (Janus.Common.Helpers.Compare(value, item.Value, null, true) == 0)
+					if (Utilities.CompareValues(value, item.Value, null, true) == 0)
 						return item;
 				}
 				return null;
@@ -374,7 +374,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void Sort()
 		{
-			Janus.Windows.TimeLine.TimeLineValueListSortCompare sorter = new TimeLineValueListSortCompare();
+			ValueListItemComparer sorter = new ValueListItemComparer();
 			_array.Sort(sorter);  
 		}
 
