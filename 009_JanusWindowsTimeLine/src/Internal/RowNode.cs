@@ -281,7 +281,7 @@ namespace Janus.Windows.TimeLine.Internal
 			RowNodeCollection parentChildNodes = this.ChildNodes;
 			if(parentChildNodes != null)
 			{
-				IComparer comparer = new JNSN(this.Tree);
+				IComparer comparer = new TimeLineComparer(this.Tree);
 
 				object previousItem = null;
 				object nextItem = null;

@@ -128,7 +128,7 @@ namespace Janus.Windows.TimeLine.Internal
 		public void Sort()
 		{
 			TimeLine tree = this.parentNode.Tree;
-			JNSN comparer = new JNSN(tree);
+			TimeLineComparer comparer = new TimeLineComparer(tree);
 
 			this.innerList.Sort(comparer);
 			
@@ -152,7 +152,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			if (this.parentNode != null)
 			{
-				IComparer comparer = new JNSN(this.parentNode.Tree);
+				IComparer comparer = new TimeLineComparer(this.parentNode.Tree);
 
 				this.innerList.Sort(comparer);
 
@@ -166,7 +166,7 @@ namespace Janus.Windows.TimeLine.Internal
 		/// </summary>
 		public void ResortItem(RowNode row)
 		{
-			IComparer comparer = new JNSN(this.parentNode.Tree);
+			IComparer comparer = new TimeLineComparer(this.parentNode.Tree);
 
 			for (int cont = 0; cont < this.innerList.Count; cont++)
 			{
