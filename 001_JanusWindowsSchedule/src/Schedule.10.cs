@@ -409,12 +409,12 @@ namespace Janus.Windows.Schedule
 
 		private int getDayAppArrayPos()
 		{
-			return aen;
+			return dayItemIndex;
 		}
 
 		private void setDayAppArrayPos(int val)
 		{
-			aen = val;
+			dayItemIndex = val;
 		}
 		
 		/// <summary>

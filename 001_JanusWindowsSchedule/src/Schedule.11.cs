@@ -440,7 +440,7 @@ namespace Janus.Windows.Schedule
 				strFormat.LineAlignment = StringAlignment.Near;
 				strFormat.FormatFlags = StringFormatFlags.NoWrap;
 				
-				this.DrawWallPaper(grfx, this.ClientRectangle, this.backColor, this.BackgroundImage, clippingRegion);
+				this.DrawWallPaper(grfx, this.ClientRectangle, this.BackColor, this.BackgroundImage, clippingRegion);
 
 				ScheduleFormatStyle newStyle = null;
 				Brush brush, brushForeColor;
@@ -463,12 +463,12 @@ namespace Janus.Windows.Schedule
 					dirtyMonthRect = System.Drawing.Rectangle.Intersect(clippingRegion, monthBounds);
 					if (!dirtyMonthRect.IsEmpty)
 					{
-						newStyle = new ScheduleFormatStyle(this.itemsByMonth);
+						newStyle = new ScheduleFormatStyle(this.monthDaysFormatStyle);
 						// Even months get the alternate month style layered over the base style,
 						// so February cells differ from March cells.
 						if (monthArea.Date.Month %2 == 0)
 						{
-							newStyle = newStyle.CreateNewStyle(this.alternateMonthStyle );
+							newStyle = newStyle.CreateNewStyle(this.alternatingMonthDaysFormatStyle );
 						}
 						if (monthArea.Date != null)
 						{
@@ -596,7 +596,7 @@ namespace Janus.Windows.Schedule
 				{
 					this.appearance = value;
 					this.Invalidate();
-					if(this.ScheduleView == Janus.Windows.Schedule.ScheduleView.DayView
+					if(this.View == Janus.Windows.Schedule.ScheduleView.DayView
 						&&this.headerControl != null)
 					{
 						this.headerControl.Invalidate();
@@ -623,7 +623,7 @@ namespace Janus.Windows.Schedule
                     this.compressWeekEnds = value;
 
                     // Only month view is laid out again when this changes.
-                    if (this.ScheduleView == Janus.Windows.Schedule.ScheduleView.MonthView)
+                    if (this.View == Janus.Windows.Schedule.ScheduleView.MonthView)
                     {
                         this.UpdateLayout();
                     }
@@ -1128,11 +1128,11 @@ namespace Janus.Windows.Schedule
 			{
 				// Even months use the alternate month style alone as the base, not layered over
 				// itemsByMonth as in DrawGridMonth.
-				newStyle = new ScheduleFormatStyle(this.alternateMonthStyle);
+				newStyle = new ScheduleFormatStyle(this.alternatingMonthDaysFormatStyle);
 			}
 			else
 			{
-				newStyle = new ScheduleFormatStyle(this.itemsByMonth);
+				newStyle = new ScheduleFormatStyle(this.monthDaysFormatStyle);
 			}
 			if (monthArea.Date != null)
 			{
@@ -1143,7 +1143,7 @@ namespace Janus.Windows.Schedule
 
 		internal ScheduleFormatStyle GetDayHeaderStyle(DayColumn monthArea)
 		{
-			ScheduleFormatStyle newStyle = new ScheduleFormatStyle(this.dayHeaderMonths);
+			ScheduleFormatStyle newStyle = new ScheduleFormatStyle(this.headersFormatStyle);
 			if (monthArea.Date != null)
 			{
 				newStyle = newStyle.CreateNewStyle(monthArea.Date);
@@ -1182,7 +1182,7 @@ namespace Janus.Windows.Schedule
 
 		    ScheduleFormatStyle command = null;
 
-			this.DrawWallPaper(grfx, this.ClientRectangle, this.backColor, this.BackgroundImage, clippingRegion);
+			this.DrawWallPaper(grfx, this.ClientRectangle, this.BackColor, this.BackgroundImage, clippingRegion);
 
 			Brush brushItems;
 			foreach(DayColumn intervalRow in this.monthAreas)
@@ -1195,7 +1195,7 @@ namespace Janus.Windows.Schedule
 					// Only the part below the day header strip is filled here.
 					bounds.Y += this.dayHeaderHeight;
 					bounds.Height -= this.dayHeaderHeight;
-					command = new ScheduleFormatStyle(this.dayHeaderMonths);
+					command = new ScheduleFormatStyle(this.headersFormatStyle);
 
 					if (intervalRow.Date != null)
 					{

@@ -203,10 +203,10 @@ namespace Janus.Windows.Schedule
 				Invalidate();
 			}
 			// yx is disposed on every call, even when the position did not change.
-			if (this.yx != null)
+			if (this.hiddenAppointmentsWindow != null)
 			{
-				this.yx.Dispose();
-				this.yx = null;
+				this.hiddenAppointmentsWindow.Dispose();
+				this.hiddenAppointmentsWindow = null;
 			}
 		}
 
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
 							this.selectedAppointments.Add(sa.sourceAppointment);
 						}
 						this.agh = true;
-						this.aaw = false;
+						this.dragMoved = false;
 					}
 					else
 					{

@@ -59,7 +59,7 @@ namespace Janus.Windows.Schedule
 				e.Action = DragAction.Cancel;
 
 				// Restore previous position
-				if (allowDragCopy)
+				if (copyAppointmentWhileDragging)
 				{
 					selectedAppointments.UpdateActions();
 
@@ -167,7 +167,7 @@ namespace Janus.Windows.Schedule
 
 			}	
 			
-			if (allowDragCopy)
+			if (copyAppointmentWhileDragging)
 			{
 				if (this.Bounds.Contains(newPos.X, newPos.Y))
 				{
@@ -1266,8 +1266,8 @@ namespace Janus.Windows.Schedule
 
 				// firstVisibleDate follows the first visible date in day view. When no dates are
 				// visible it keeps its previous value.
-				if (visibleDates.Count > 0)
-					firstVisibleDate = visibleDates[0];
+				if (dates.Count > 0)
+					firstVisibleDate = dates[0];
 
 				OnDatesChanged(e);
 				updatingDates = false;

@@ -322,9 +322,9 @@ namespace Janus.Windows.Schedule
 			}
 
 			// The popup is created and sized once. Later calls only change its date.
-			if (yx == null)
+			if (hiddenAppointmentsWindow == null)
 			{
-				yx = new JNSAF(this, date, -1, HiddenAppointmentMode.Manual);
+				hiddenAppointmentsWindow = new JNSAF(this, date, -1, HiddenAppointmentMode.Manual);
 				Point p = Cursor.Position;
 				Graphics g = base.CreateGraphics();
 				p = PointToClient(p);
@@ -336,16 +336,16 @@ namespace Janus.Windows.Schedule
 				size.Height += 2;
 
 				Rectangle rect = new Rectangle(GetViewWidth() - size.Width - 5, p.Y, size.Width, size.Height);
-				yx.Bounds = rect;
-				yx.SetActive(true);
+				hiddenAppointmentsWindow.Bounds = rect;
+				hiddenAppointmentsWindow.SetActive(true);
 				g.Dispose();
 				g = null;
-				base.Controls.Add(yx);
+				base.Controls.Add(hiddenAppointmentsWindow);
 			}
 			else
 			{
-				yx.PointDate = date;
-				yx.Invalidate();
+				hiddenAppointmentsWindow.PointDate = date;
+				hiddenAppointmentsWindow.Invalidate();
 			}
 		}
 

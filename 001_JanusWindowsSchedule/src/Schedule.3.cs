@@ -969,7 +969,7 @@ namespace Janus.Windows.Schedule
                     // The control scrolls only when that row lies outside the visible rows
                     // aci.Value to aci.Value + vcount - 1. Without aci, the row is stored in aco.
                     if(hour < aci.Value || hour >= last)
-                        VBar.Value = hour; 
+                        verticalScroll.Value = hour; 
                 }
                 else
                     hourScrollPosition = hour;
@@ -1030,7 +1030,7 @@ namespace Janus.Windows.Schedule
                     int last = aci.Value + vcount;
                     if(hour < aci.Value || hour > last)
                     {
-                        VBar.Value = hour;                        
+                        verticalScroll.Value = hour;                        
                         return;
                     }
                 }
@@ -1119,7 +1119,7 @@ namespace Janus.Windows.Schedule
                     s.Editing = false;
                     ss.Add(s);
                 }
-                if(this.aaw)
+                if(this.dragMoved)
                 {
                     // abi is false while the appointments are removed from zb and zc, and true
                     // again while they are re-added to zb only.

@@ -955,7 +955,7 @@ namespace Janus.Windows.Schedule
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
 			au();
-			agd = false;
+			dragEntered = false;
 			foreach (AppointmentRenderer item in dayItems)
 			{
 				if (item.Bounds.Contains(e.X, e.Y))
@@ -1150,7 +1150,7 @@ namespace Janus.Windows.Schedule
 				}
 				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !acd)
 				{
-					if (!editing && agd)
+					if (!editing && dragEntered)
 					{
 						DateTime dateTime = DateTime.MinValue;
 						if (view == ScheduleView.DayView)

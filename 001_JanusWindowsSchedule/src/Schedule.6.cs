@@ -263,13 +263,13 @@ namespace Janus.Windows.Schedule
                 {
                     if (this.hideSelection == HideSelection.HighlightInactive)
                     {
-                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.inactiveSelectedFormatStyle);
+                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.selectedInactiveFormatStyle);
                     }
                 }
             }
             else
             {
-                scheduleFormatStyle = new ScheduleFormatStyle(this.captionFormatStyle);
+                scheduleFormatStyle = new ScheduleFormatStyle(this.headersFormatStyle);
                 if (base.ContainsFocus || this.hideSelection == HideSelection.None)
                 {
                     scheduleFormatStyle = scheduleFormatStyle.Intersect(this.selectedFormatStyle);
@@ -278,7 +278,7 @@ namespace Janus.Windows.Schedule
                 {
                     if (this.hideSelection == HideSelection.HighlightInactive)
                     {
-                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.inactiveSelectedFormatStyle);
+                        scheduleFormatStyle = scheduleFormatStyle.Intersect(this.selectedInactiveFormatStyle);
                     }
                 }
             }
@@ -740,7 +740,7 @@ namespace Janus.Windows.Schedule
         private void CreateDateCaptions(Graphics graphics)
         {
             bool flag = true;
-            ScheduleFormatStyle scheduleFormatStyle = new ScheduleFormatStyle(this.captionFormatStyle);
+            ScheduleFormatStyle scheduleFormatStyle = new ScheduleFormatStyle(this.headersFormatStyle);
             foreach (DayColumn appointmentCalendarItem in this.layoutItems)
             {
                 DateTime dateTime = appointmentCalendarItem.GetDate();
@@ -1100,7 +1100,7 @@ namespace Janus.Windows.Schedule
                 scheduleAppointment.dataRow = this.currencyManager.List[index];
                 scheduleAppointment.schedule = this;
                 this.addAction = AddAction.DataSourceNotification;
-                if (index < this.dataAppointments.Count - 1) {
+                if (index < this.allAppointments.Count - 1) {
                     this.layoutDirty = true;
                     this.appointments.Insert(index, scheduleAppointment);
                 }
@@ -1260,7 +1260,7 @@ namespace Janus.Windows.Schedule
                             // before the exception is rethrown, so it does not stay on screen
                             // without a row.
                             this.appointments.Detach(appointment);
-                            this.dataAppointments.RemoveInternal(appointment);
+                            this.allAppointments.RemoveInternal(appointment);
                             throw ex;
                         }
                     }

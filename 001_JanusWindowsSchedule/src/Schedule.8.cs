@@ -52,8 +52,8 @@ namespace Janus.Windows.Schedule
 			this.timeFormat = (TimeFormat)JanusLayoutReader.GetPropertyValue(layoutReader, "TimeFormat", typeof(TimeFormat), TimeFormat.TwelveHours);
 			this.VerticalScrollBar = (VerticalScrollBar)JanusLayoutReader.GetPropertyValue(layoutReader, "VerticalScrollBar", typeof(VerticalScrollBar), VerticalScrollBar.Automatic);
 			this.Weeks = (int)JanusLayoutReader.GetPropertyValue(layoutReader, "Weeks", typeof(int), 5);
-			this.workEndTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkEndTime", typeof(TimeSpan), new TimeSpan(17, 0, 0));
-			this.workStartTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkStartTime", typeof(TimeSpan), new TimeSpan(8, 0, 0));
+			this.workingHourEnd = (TimeSpan)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkEndTime", typeof(TimeSpan), new TimeSpan(17, 0, 0));
+			this.workingHourStart = (TimeSpan)JanusLayoutReader.GetPropertyValue(layoutReader, "WorkStartTime", typeof(TimeSpan), new TimeSpan(8, 0, 0));
 			this.HighlightCurrentTime = (TriState)JanusLayoutReader.GetPropertyValue(layoutReader, "HighlightCurrentTime", typeof(TriState), TriState.Empty);
 			this.highlightWorkTime = (bool)JanusLayoutReader.GetPropertyValue(layoutReader, "HighlightWorkTime", typeof(bool), false);
 			this.currentPanel = (int)JanusLayoutReader.GetPropertyValue(layoutReader, "CurrentPanel", typeof(int), -1);				
@@ -104,8 +104,8 @@ namespace Janus.Windows.Schedule
 			if (this.timeFormat != TimeFormat.TwelveHours) layoutWriter.AddValue("TimeFormat", this.timeFormat);
 			if (VerticalScrollBar != VerticalScrollBar.Automatic) layoutWriter.AddValue("VerticalScrollBar", VerticalScrollBar);			
 			if (this.weeks != 5) layoutWriter.AddValue("Weeks", this.weeks);	
-			if (ShouldSerializeWorkEndTime()) layoutWriter.AddValue("WorkEndTime", this.workEndTime);
-			if (ShouldSerializeWorkStartTime()) layoutWriter.AddValue("WorkStartTime", this.workStartTime);
+			if (ShouldSerializeWorkEndTime()) layoutWriter.AddValue("WorkEndTime", this.workingHourEnd);
+			if (ShouldSerializeWorkStartTime()) layoutWriter.AddValue("WorkStartTime", this.workingHourStart);
 			if (this.highlightWorkTime) layoutWriter.AddValue("HighlightWorkTime", this.highlightWorkTime);
 			if (this.highlightCurrentTime != TriState.Empty) layoutWriter.AddValue("HighlightCurrentTime", this.highlightCurrentTime);
 			// This mask must equal the WorkingDays fallback in LoadLayoutReader.
@@ -171,7 +171,7 @@ namespace Janus.Windows.Schedule
                     }
 					// While the control is loading, the layout is only attached and ApplyLayout is
 					// not run.
-					if(this.isLoading) return;
+					if(this.loadingLayout) return;
                     this.ApplyLayout();                    
                 }
             }
@@ -202,7 +202,7 @@ namespace Janus.Windows.Schedule
                 // Binding comes from currentLayout, not from the layout GetProperLayout returned.
                 this.SetDataBinding(this.currentLayout.DataSource, new BindingMemberInfo(this.currentLayout.DataMember), true);
                 //call LayoutLoad if the control is not in the process of loading itself                
-                if(!this.isLoading) this.OnLayoutLoad(EventArgs.Empty);
+                if(!this.loadingLayout) this.OnLayoutLoad(EventArgs.Empty);
             }
             // CurrentLayoutChanged is raised in both branches. LayoutLoad is raised only when
             // stored settings were applied outside loading.
@@ -410,7 +410,7 @@ namespace Janus.Windows.Schedule
 			}
 			// Time-setting exceptions and working-hour ranges have no persistence flag. They force
 			// serialization only when there is no current layout at all.
-			if (this.timeSettings.Exceptions.Count > 0 || this.timeSettings.WorkingHoursRange.Count > 0)
+			if (this.workingHoursSchema.Exceptions.Count > 0 || this.workingHoursSchema.WorkingHoursRange.Count > 0)
 			{
 				if (currentLayout == null)
 					return true;

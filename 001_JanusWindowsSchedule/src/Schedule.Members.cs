@@ -512,6 +512,18 @@ namespace Janus.Windows.Schedule
 				this.SetDataRowValue(item, member, value);
 		}
 
+		/// <summary>True when the appointments come from a data source.</summary>
+		internal bool IsBound
+		{
+			get { return this.dataSource != null && this.listManager != null; }
+		}
+
+		/// <summary>True when the system draws with visual styles.</summary>
+		internal bool IsWindowsXPSupported
+		{
+			get { return JNSAV.a(); }
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{
