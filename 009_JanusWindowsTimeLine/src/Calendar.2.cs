@@ -563,12 +563,12 @@ namespace Janus.Windows.TimeLine
                     && (currAddMonth.Month == ((DateTime)this.draggingObject).Month)
                     && (currAddMonth.Year == ((DateTime)this.draggingObject).Year))
                 {
-                    Brush brush3 = this.styles.GetBackBrushFor(rect);
+                    Brush brush3 = this.styles.GetBackColorBrush(rect);
                     if (brush3 != null)
                     {
                         pe.Graphics.FillRectangle(brush3, rect);
                     }
-                    Brush brush4 = this.styles.GetCaptionBrush(SystemColors.HighlightText);
+                    Brush brush4 = this.styles.GetForeColorBrush(SystemColors.HighlightText);
                     if (brush4 != null)
                     {
                         pe.Graphics.DrawString(currAddMonth.ToString("Y", Application.CurrentCulture), this.Font, brush4, (RectangleF)rect, centerFormat);
@@ -594,7 +594,7 @@ namespace Janus.Windows.TimeLine
             borderPen.Dispose();
             borderPen = null;
             // Called once after the loop, following the brushes that styles handed out.
-            this.styles.Release();
+            this.styles.ResetCache();
         }
 
         internal object t_draggingObject

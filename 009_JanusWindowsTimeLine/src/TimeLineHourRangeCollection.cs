@@ -204,7 +204,7 @@ namespace Janus.Windows.TimeLine
 			// from the style passed in.
 			foreach(TimeLineHourRange hourRange in this.List)
 			{
-				style = style.Combine(hourRange.FormatStyle);
+				style = style.Override(hourRange.FormatStyle);
 			}
 			return style;
 		}

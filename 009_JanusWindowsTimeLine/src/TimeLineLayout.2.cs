@@ -124,7 +124,7 @@ namespace Janus.Windows.TimeLine
 
 		internal TimeLine Root()
 		{
-			return this._parentLayout != null ? this._parentLayout.Root() : this._owner;
+			return this._parentLayout != null ? this._parentLayout.GetOwnerControl() : this._owner;
 		}
 
 		internal TimeLine GetOwner()
@@ -133,7 +133,7 @@ namespace Janus.Windows.TimeLine
 				return this._owner;
 
 			if (this._parentLayout != null)
-				return this._parentLayout.Root();
+				return this._parentLayout.GetOwnerControl();
 
 			return null;
 		}

@@ -100,7 +100,7 @@ namespace Janus.Windows.TimeLine
 		internal Janus.Windows.TimeLine.TimeLine GetOwnerControl()
 		{
 			if (this.owner != null)
-				return this.owner.Control;
+				return this.owner.GetOwner();
 
 			return null;
 		}
@@ -114,7 +114,7 @@ namespace Janus.Windows.TimeLine
 			get
 			{
 				if (this.owner != null)
-					return this.owner.Layout;
+					return this.owner.ParentLayout;
 
 				return null;
 			}
@@ -261,9 +261,9 @@ namespace Janus.Windows.TimeLine
 				if (this.owner != null)
 				{
 					if (value)
-						this.owner.Control.CurrentLayout = this;
+						this.owner.GetOwner().CurrentLayout = this;
 					else
-						this.owner.Control.CurrentLayout = null;
+						this.owner.GetOwner().CurrentLayout = null;
 
 					return;
 				}

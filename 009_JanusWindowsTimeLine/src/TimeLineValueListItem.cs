@@ -145,7 +145,7 @@ namespace Janus.Windows.TimeLine
                 if (this.owner == null)
                     return null;
 
-                return owner.TimeLine;
+                return owner.GetOwner();
             }
         }
 

@@ -36,7 +36,7 @@ namespace Janus.Windows.TimeLine
 				| DayOfWeek.Wednesday | DayOfWeek.Thursday | DayOfWeek.Friday | DayOfWeek.Saturday;
 
 			this.hourRangeValue = new TimeLineHourRange(days, TimeSpan.Zero, new TimeSpan(24, 0, 0));
-			this.hourRangeValue.ajh = this;
+			this.hourRangeValue.owner = this;
 		}
         /// <summary>
 		/// Initializes a new instance of the WorkingHourException class.
