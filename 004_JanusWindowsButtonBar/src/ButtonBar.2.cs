@@ -368,7 +368,7 @@ namespace Janus.Windows.ButtonBar
 					break;
 			}
 			// Runs for every style, after the style-specific settings.
-			this.GroupsBackgroundFormatStyle.AssignStyle(style);
+			this.GroupsBackgroundFormatStyle.ApplyButtonBarStyle(style);
 			this.a(false);
 		}
 
@@ -423,7 +423,7 @@ namespace Janus.Windows.ButtonBar
 			this.KeepSelection = true;
 			this.itemAppearance = ItemAppearance.PopUp;
 			this.selectionArea = SelectionArea.FullItem;
-			this.SelectedItemFormatStyle.AssignStyle(ButtonBarStyle.VisualStudio);
+			this.SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.VisualStudio);
 			this.selectIndexOnMouseMove = false;
 			this.a(true);
 		}
@@ -462,8 +462,8 @@ namespace Janus.Windows.ButtonBar
 			this.KeepSelection = false;
 			this.selectionArea = SelectionArea.Image;
 			this.itemAppearance = ItemAppearance.Flat;
-			this.SelectedItemFormatStyle.AssignStyle(ButtonBarStyle.OfficeXP);
-			this.HoverItemFormatStyle.AssignStyle(ButtonBarStyle.OfficeXP);
+			this.SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.OfficeXP);
+			this.HoverItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.OfficeXP);
 			this.selectIndexOnMouseMove = true;
 		}
 		#endregion
@@ -477,10 +477,10 @@ namespace Janus.Windows.ButtonBar
 			this.selectionArea = SelectionArea.Image;
 			this.selectIndexOnMouseMove = true;
 			this.itemAppearance = ItemAppearance.Flat;
-			this.SelectedItemFormatStyle.AssignStyle(ButtonBarStyle.Office2003);
-			this.HoverItemFormatStyle.AssignStyle(ButtonBarStyle.Office2003);
-			this.GroupsFormatStyle.AssignStyle(ButtonBarStyle.Office2003);
-			this.hoverItemFormatStyle.AssignStyle(ButtonBarStyle.Office2003);
+			this.SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+			this.HoverItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+			this.GroupsFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+			this.hoverItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
 		}
 
 		#endregion
@@ -494,8 +494,8 @@ namespace Janus.Windows.ButtonBar
 			this.KeepSelection = true;
 			this.selectionArea = SelectionArea.FullItem;
 			this.itemAppearance = ItemAppearance.Flat;
-			this.SelectedItemFormatStyle.AssignStyle(ButtonBarStyle.CommonDialog);
-			this.HoverItemFormatStyle.AssignStyle(ButtonBarStyle.CommonDialog);
+			this.SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.CommonDialog);
+			this.HoverItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.CommonDialog);
 			this.selectIndexOnMouseMove = true;
 		}
 		#endregion

@@ -300,9 +300,9 @@ namespace Janus.Windows.ButtonBar
 		private int MeasureGroupHeight( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle innerStyle )
 		{
 			int height;
-			ButtonBarFormatStyle f1 = innerStyle.GetStyle(group.FormatStyle);
+			ButtonBarFormatStyle f1 = innerStyle.Merge(group.FormatStyle);
 			if( ( group.state & ItemState.Focus ) != 0 )
-				f1 = f1.GetStyle(hoverGroupFormatStyle);
+				f1 = f1.Merge(hoverGroupFormatStyle);
 			Font ft1 = f1.GetFont(this.Font);
 			height = (int)ft1.GetHeight( g );
 			int size1 = GetGroupImageSize(group).Height;
@@ -329,8 +329,8 @@ namespace Janus.Windows.ButtonBar
 		private void ArrangeGroupHorizontal( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
 		{
 			ButtonBarFormatStyle f1, f2, f3 = null;
-			f1 = backStyle.GetStyle(itemsFormatStyle);
-			f2 = f1.GetStyle(group.ItemsFormatStyle);
+			f1 = backStyle.Merge(itemsFormatStyle);
+			f2 = f1.Merge(group.ItemsFormatStyle);
 			StringFormat sf1 = new StringFormat();
 			sf1.Alignment = StringAlignment.Center;
 			sf1.LineAlignment = StringAlignment.Center;
@@ -378,7 +378,7 @@ namespace Janus.Windows.ButtonBar
 					item = group.Items[size1];
 					if( item.Visible )
 					{
-						f3 = f2.GetStyle(item.FormatStyle);
+						f3 = f2.Merge(item.FormatStyle);
 						ft1 = f3.GetFont(this.Font);
 						size = GetItemImageSize( item );
 						size2 = size.Width;
@@ -434,7 +434,7 @@ namespace Janus.Windows.ButtonBar
 					tempItem = group.Items[size3];
 					if( tempItem.Visible )
 					{
-						f3 = f2.GetStyle(tempItem.FormatStyle);
+						f3 = f2.Merge(tempItem.FormatStyle);
 						size = GetItemImageSize( tempItem );
 						// Width is icon + 9, plus text + 3 when there is text, e.g. 16 + 9 + 40 +
 						// 3 = 68.
@@ -468,7 +468,7 @@ namespace Janus.Windows.ButtonBar
 						// A derived style is disposed only when GetStyle returned a new object. f2
 						// is still in use.
 						if( f3 != f2 )
-							f3.Dispose();
+							f3.DisposeResources();
 						f3 = null;
 					}
 				}
@@ -490,7 +490,7 @@ namespace Janus.Windows.ButtonBar
 						item1 = group.Items[currPos];
 						if( item1.Visible )
 						{
-							f3 = f2.GetStyle(item1.FormatStyle);
+							f3 = f2.Merge(item1.FormatStyle);
 							size = GetItemImageSize( item1 );
 							currWidth = size.Width + 9;
 							if( item1.Text.Length > 0 )
@@ -525,7 +525,7 @@ namespace Janus.Windows.ButtonBar
                             }
 
 							if( f3 != f2 )
-								f3.Dispose();
+								f3.DisposeResources();
 							f3 = null;
 						}
 					}
@@ -544,16 +544,16 @@ namespace Janus.Windows.ButtonBar
 			// Styles are released in reverse order of creation, each only if it differs from its
 			// parent.
 			if( f2 != f1 )
-				f2.Dispose();
+				f2.DisposeResources();
 			if( f1 != backStyle )
-				f1.Dispose();
+				f1.DisposeResources();
 			
 		}
 
 		private void ArrangeGroupFullItemSelection( Graphics g, ButtonBarGroup group, ButtonBarFormatStyle backStyle )
 		{
-			ButtonBarFormatStyle groupFormat = backStyle.GetStyle(itemsFormatStyle);
-			ButtonBarFormatStyle innerStyle = groupFormat.GetStyle(group.ItemsFormatStyle);
+			ButtonBarFormatStyle groupFormat = backStyle.Merge(itemsFormatStyle);
+			ButtonBarFormatStyle innerStyle = groupFormat.Merge(group.ItemsFormatStyle);
 			ButtonBarFormatStyle itemStyle;
 			int maxY = this.clientArea.Top;
 			int maxHeight;
@@ -604,7 +604,7 @@ namespace Janus.Windows.ButtonBar
 					item1 = group.Items[size3];
 					if( item1.Visible )
 					{
-						itemStyle = innerStyle.GetStyle(item1.FormatStyle);
+						itemStyle = innerStyle.Merge(item1.FormatStyle);
 						size = GetItemImageSize(item1);
 						wid = size.Width;
 						hei = size.Height;
@@ -626,7 +626,7 @@ namespace Janus.Windows.ButtonBar
 						maxY = item1.Boundaries.Bottom;
 
 						if( itemStyle != innerStyle )
-							itemStyle.Dispose();
+							itemStyle.DisposeResources();
 						itemStyle = null;
 					}
 				}
@@ -639,7 +639,7 @@ namespace Janus.Windows.ButtonBar
 						iter = group.Items[size4];
 						if( iter.Visible )
 						{
-							itemStyle = innerStyle.GetStyle(iter.FormatStyle);
+							itemStyle = innerStyle.Merge(iter.FormatStyle);
 							size = GetItemImageSize(iter);
 							wid = size.Width;
 							hei = size.Height;
@@ -661,7 +661,7 @@ namespace Janus.Windows.ButtonBar
 							iter.TextBoundsY = iter.ImageBoundaries.Bottom + 2;
 
 							if( itemStyle != innerStyle )
-								itemStyle.Dispose();
+								itemStyle.DisposeResources();
 							itemStyle = null;
 						}
 					}
@@ -684,7 +684,7 @@ namespace Janus.Windows.ButtonBar
 					iter = group.Items[size2];
 					if( iter.Visible )
 					{
-						itemStyle = innerStyle.GetStyle(iter.FormatStyle);
+						itemStyle = innerStyle.Merge(iter.FormatStyle);
 						size = GetItemImageSize(iter);
 						wid = size.Width;
 						hei = size.Height;
@@ -704,7 +704,7 @@ namespace Janus.Windows.ButtonBar
 						maxX = iter.Boundaries.Right;
 
 						if( itemStyle != innerStyle )
-							itemStyle.Dispose();
+							itemStyle.DisposeResources();
 						itemStyle = null;
 
 					}
@@ -718,7 +718,7 @@ namespace Janus.Windows.ButtonBar
 						item1 = group.Items[minX];
 						if( item1.Visible )
 						{
-							itemStyle = innerStyle.GetStyle(item1.FormatStyle);
+							itemStyle = innerStyle.Merge(item1.FormatStyle);
 							size = GetItemImageSize(item1);
 							wid = size.Width;
 							hei = size.Height;
@@ -736,7 +736,7 @@ namespace Janus.Windows.ButtonBar
 							item1.ImageBoundaries = new Rectangle( cenetedX, height, wid, hei ); 
 
 							if( itemStyle != innerStyle )
-								itemStyle.Dispose();
+								itemStyle.DisposeResources();
 							itemStyle = null;
 
 						}
@@ -745,9 +745,9 @@ namespace Janus.Windows.ButtonBar
 			}
 
 			if( innerStyle != groupFormat )
-				innerStyle.Dispose();
+				innerStyle.DisposeResources();
 			if( groupFormat != backStyle )
-				groupFormat.Dispose();
+				groupFormat.DisposeResources();
 		}
 
 		/// <summary>
@@ -759,8 +759,8 @@ namespace Janus.Windows.ButtonBar
 			if( group == null || group.Container )
 				return;
 
-			ButtonBarFormatStyle f1 = backStyle.GetStyle(itemsFormatStyle);
-			ButtonBarFormatStyle f2 = f1.GetStyle(group.FormatStyle);
+			ButtonBarFormatStyle f1 = backStyle.Merge(itemsFormatStyle);
+			ButtonBarFormatStyle f2 = f1.Merge(group.FormatStyle);
 			ButtonBarFormatStyle f3, f4;
 			if( group.Items.Count > 0 && group.Visible )
 			{
@@ -805,8 +805,8 @@ namespace Janus.Windows.ButtonBar
 						ButtonBarItem number = group.Items[maxWidth];
 						if( number.Visible )
 						{
-							f4 = f2.GetStyle(number.FormatStyle);
-							f3 = f4.GetStyle(hoverItemFormatStyle);
+							f4 = f2.Merge(number.FormatStyle);
+							f3 = f4.Merge(hoverItemFormatStyle);
 							fnt1 = GetItemImageSize(number).Width + 9;
 							if( number.Text.Length > 0 )
 							{
@@ -821,9 +821,9 @@ namespace Janus.Windows.ButtonBar
 							maxX = maxX + hei;
 
 							if( f3 != f4 )
-								f3.Dispose();
+								f3.DisposeResources();
 							if( f4 != f2 )
-								f4.Dispose();
+								f4.DisposeResources();
 							f4 = null;
 						}
 					}
@@ -837,7 +837,7 @@ namespace Janus.Windows.ButtonBar
 							ButtonBarItem size = group.Items[wid];
 							if( size.Visible )
 							{
-								f4 = f2.GetStyle(size.FormatStyle);
+								f4 = f2.Merge(size.FormatStyle);
 								maxWidth = GetItemImageSize(size).Width + 9;
 								if( size.Text.Length > 0 )
 								{
@@ -850,7 +850,7 @@ namespace Janus.Windows.ButtonBar
 								size.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );
 
 								if( f4 != f2 )
-									f4.Dispose();
+									f4.DisposeResources();
 								f4 = null;
 
 							}
@@ -894,7 +894,7 @@ namespace Janus.Windows.ButtonBar
 						tempVisibleItem = group.Items[hei1];
 						if( tempVisibleItem.Visible )
 						{
-							f4 = f2.GetStyle(tempVisibleItem.FormatStyle);
+							f4 = f2.Merge(tempVisibleItem.FormatStyle);
 
 							size1 = GetItemImageSize( tempVisibleItem );
 							hei = size1.Width;
@@ -919,7 +919,7 @@ namespace Janus.Windows.ButtonBar
 							maxX = tempVisibleItem.TextBounds.Bottom + 10;
 
 							if( f4 != f2 )
-								f4.Dispose();
+								f4.DisposeResources();
 							f4 = null;
 						}
 					}
@@ -932,7 +932,7 @@ namespace Janus.Windows.ButtonBar
 							tempVisibleItem = group.Items[size];
 							if( tempVisibleItem.Visible )
 							{
-								f4 = f2.GetStyle( tempVisibleItem.FormatStyle );
+								f4 = f2.Merge( tempVisibleItem.FormatStyle );
 								Size size3 = GetItemImageSize( tempVisibleItem );
 								hei = size3.Width;
 								size2 = size3.Height;
@@ -957,7 +957,7 @@ namespace Janus.Windows.ButtonBar
 								tempVisibleItem.TextBoundsY = tempVisibleItem.Boundaries.Bottom;
 
 								if( f4 != f2 )
-									f4.Dispose();
+									f4.DisposeResources();
 								f4 = null;
 							}
 						}
@@ -966,9 +966,9 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 			if( f2 != f1 )
-				f2.Dispose();
+				f2.DisposeResources();
 			if( f1 != backStyle )
-				f1.Dispose();
+				f1.DisposeResources();
 		}
 
 		/// <summary>

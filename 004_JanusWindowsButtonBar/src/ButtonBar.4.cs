@@ -33,7 +33,7 @@ namespace Janus.Windows.ButtonBar
 
 			// At the end, d() is called on style only when a returned an object other than
 			// formatStyle.
-			ButtonBarFormatStyle style = formatStyle.a(groupsFormatStyle);
+			ButtonBarFormatStyle style = formatStyle.Merge(groupsFormatStyle);
 
 
 			int arrowWidth = System.Windows.Forms.SystemInformation.HorizontalScrollBarArrowWidth;
@@ -156,7 +156,7 @@ namespace Janus.Windows.ButtonBar
 
                 primaryHelper.Location = new Point(activeGroup.Bounds.Left, workArea.Top);
                 primaryHelper.Size = new Size(buttonSize, buttonSize);
-                primaryHelper.a(style.a(activeGroup.FormatStyle));
+                primaryHelper.a(style.Merge(activeGroup.FormatStyle));
 
                 // p returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
                 // edge to workArea.Right minus one button. Example: workArea.Right 500, activeGroup right 120, button
@@ -187,7 +187,7 @@ namespace Janus.Windows.ButtonBar
 
                     secondaryHelper.Location = new Point(nextGroup.Bounds.Left, workArea.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                    secondaryHelper.a(style.a(groups[activeGroup.Index + 1].FormatStyle));
+                    secondaryHelper.a(style.Merge(groups[activeGroup.Index + 1].FormatStyle));
                 }
             }
             else
@@ -219,7 +219,7 @@ namespace Janus.Windows.ButtonBar
 
             if (style != formatStyle)
             {
-                style.d();
+                style.DisposeResources();
             }
         }
 
@@ -447,7 +447,7 @@ namespace Janus.Windows.ButtonBar
                     return;
 			    }
 
-				ButtonBarFormatStyle baseStyle = formatStyle.a(groupsFormatStyle);
+				ButtonBarFormatStyle baseStyle = formatStyle.Merge(groupsFormatStyle);
 
 
 				int arrowHeight = System.Windows.Forms.SystemInformation.VerticalScrollBarArrowHeight;
@@ -464,12 +464,12 @@ namespace Janus.Windows.ButtonBar
 						{
 							// The per-group merged style is released right after measuring when it
 							// is a new object.
-							ButtonBarFormatStyle groupStyle = baseStyle.a(group.FormatStyle);
+							ButtonBarFormatStyle groupStyle = baseStyle.Merge(group.FormatStyle);
 
 							groupHeight = this.a(graphics, group, groupStyle);
 							if (groupStyle != baseStyle)
 							{
-								groupStyle.d();
+								groupStyle.DisposeResources();
 							}
 
 							Rectangle r = new Rectangle(this.workArea.Left, top, this.workArea.Width, groupHeight);
@@ -581,7 +581,7 @@ namespace Janus.Windows.ButtonBar
 
                     primaryHelper.Location = new Point(activeGroup.Bounds.Right, activeGroup.Bounds.Top);
                     primaryHelper.Size = new Size(buttonSize, buttonSize);
-                    primaryHelper.a(baseStyle.a(activeGroup.FormatStyle));
+                    primaryHelper.a(baseStyle.Merge(activeGroup.FormatStyle));
 
                     ButtonBarGroup nextGroup = p();
 
@@ -610,7 +610,7 @@ namespace Janus.Windows.ButtonBar
 
                         secondaryHelper.Location = new Point(nextGroup.Bounds.Right, clientArea.Bottom);
                         secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                        secondaryHelper.a(baseStyle.a(this.Groups[this.activeGroup.Index].FormatStyle));
+                        secondaryHelper.a(baseStyle.Merge(this.Groups[this.activeGroup.Index].FormatStyle));
                     }
                 }
                 else
@@ -657,7 +657,7 @@ namespace Janus.Windows.ButtonBar
 
                 if (formatStyle != baseStyle)
                 {
-                    baseStyle.d();
+                    baseStyle.DisposeResources();
                 }
 			}
 			catch (Exception ex)

@@ -28,7 +28,7 @@ namespace Janus.Windows.ButtonBar
 			if (dropButtonIndex != -1)
 			{
 				Rectangle bounds = groups[dropButtonIndex].Bounds;
-				if (!a(ThemedArea.Groups))
+				if (!IsThemed(ThemedArea.Groups))
 					this.a(graphics, bounds);
 				else
 				{
@@ -55,7 +55,7 @@ namespace Janus.Windows.ButtonBar
 			if (dropItemIndex != -1)
 			{
 				bounds = activeGroup.Items[dropItemIndex].Boundaries;
-				if (!a(ThemedArea.Items))
+				if (!IsThemed(ThemedArea.Items))
 				{
 					// The width is clipped so the inverted rectangle stops at the right edge of
 					// clientArea.
@@ -122,7 +122,7 @@ namespace Janus.Windows.ButtonBar
 				graphics = CreateGraphics();
 				ownsGraphics = true;
 			}
-			if (!a(ThemedArea.Items))
+			if (!IsThemed(ThemedArea.Items))
 			{
 				bounds.Location = PointToScreen(bounds.Location);
 				// This XOR-style fill works in screen coordinates, so drawing the same rectangle
@@ -782,12 +782,12 @@ namespace Janus.Windows.ButtonBar
 			// The call a() can hand back its receiver. An intermediate style is finished with d()
 			// only when it is not the style being returned.
 			ButtonBarFormatStyle defaultStyle = E();
-			ButtonBarFormatStyle controlStyle = defaultStyle.a(groupsFormatStyle);
-			ButtonBarFormatStyle groupStyle = controlStyle.a(group.FormatStyle);
+			ButtonBarFormatStyle controlStyle = defaultStyle.Merge(groupsFormatStyle);
+			ButtonBarFormatStyle groupStyle = controlStyle.Merge(group.FormatStyle);
 			if (!Object.ReferenceEquals(controlStyle, groupStyle))
-				controlStyle.d();
+				controlStyle.DisposeResources();
 			if (!Object.ReferenceEquals(defaultStyle, groupStyle))
-				defaultStyle.d();
+				defaultStyle.DisposeResources();
 			return groupStyle;
 		}
 
@@ -929,10 +929,10 @@ namespace Janus.Windows.ButtonBar
 					{
 						firstVisibleItem = null;
 						this.e((ButtonBarItem)null);
-						// The e(group) path is taken only when hasContainerGroups is off, clientArea has area and no
+						// The InitializeGroup path is taken only when hasContainerGroups is off, clientArea has area and no
 						// unfold effect is set. Otherwise the group is assigned directly.
 						if (!hasContainerGroups && clientArea.Height > 0 && clientArea.Width > 0 && unfoldEffect == UnfoldEffect.None)
-							this.e(group);
+							this.InitializeGroup(group);
 						else
 							SelectedGroup = group;
 					}
@@ -951,7 +951,7 @@ namespace Janus.Windows.ButtonBar
 						if (layoutHelper != null)
 						{
 							// Any pending layoutHelper is finished before the selection changes.
-							layoutHelper.qBorderStyleInternal;
+							layoutHelper.qz();
 							layoutHelper.b();
 							layoutHelper = null;
 						}
@@ -963,14 +963,14 @@ namespace Janus.Windows.ButtonBar
 					else if (pressedItem != null)
 					{
 						pressedItem.state = ItemState.Normal;
-						f(pressedItem);
+						RefreshGroupArea(pressedItem);
 						pressedItem = null;
 					}
 				}
 				else if (pressedItem != null)
 				{
 					pressedItem.state = ItemState.Normal;
-					f(pressedItem);
+					RefreshGroupArea(pressedItem);
 					pressedItem = null;
 				}
 			}
@@ -1118,6 +1118,43 @@ namespace Janus.Windows.ButtonBar
 					Invalidate(focusedGroup.Bounds);
 				}
 			}
+		}
+
+		/// <summary>
+		/// Makes item the one under the pointer (null: none). The item left goes back to Normal, or
+		/// to Selected when it is the kept selection; the new one shows Focus unless it is pressed
+		/// or selected. Both are redrawn.
+		/// </summary>
+		private void e(ButtonBarItem item)
+		{
+			if (!Object.ReferenceEquals(hoverItem, item))
+			{
+				if (hoverItem != null)
+				{
+					hoverItem.state = (Object.ReferenceEquals(hoverItem, selectedItem) && keepSelection) ? ItemState.Selected : ItemState.Normal;
+					Invalidate(hoverItem.Boundaries);
+				}
+				hoverItem = item;
+				if (hoverItem != null)
+				{
+					if (hoverItem.state == ItemState.Normal)
+						hoverItem.state = ItemState.Focus;
+					else if (hoverItem.state == ItemState.Selected)
+						hoverItem.state = ItemState.SelectedFocus;
+					Invalidate(hoverItem.Boundaries);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Opens a group the user picked: it becomes the selected group and its items are laid out
+		/// again from the first one.
+		/// </summary>
+		private void InitializeGroup(ButtonBarGroup group)
+		{
+			SelectedGroup = group;
+			firstVisibleItem = null;
+			this.a(true);
 		}
 
 		private ButtonBarItem y()

@@ -564,24 +564,24 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (area == ButtonBarArea.ButtonBar) {
 				ButtonBarFormatStyle fmtLayoutStyleA = new ButtonBarFormatStyle(DefaultColor);
-				return fmtLayoutStyleA.GetBackColorBrush(clientArea);
+				return fmtLayoutStyleA.GetBackBrush(clientArea);
 			}
 
 			if (area == ButtonBarArea.GroupHeader) {
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
 				ButtonBarGroup g = (ButtonBarGroup)obj;
 				if (fmt != null)
-					return fmt.GetBrush(g.Bounds);
+					return fmt.GetBackBrush(g.Bounds);
 			} else if (area == ButtonBarArea.Item) {
 				ButtonBarItem item = (ButtonBarItem)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
-				return fmt.GetBrush(item.Boundaries);
+				return fmt.GetBackBrush(item.Boundaries);
 			} else {
 				// The discarded cast checks obj's type and throws InvalidCastException when the
 				// wrong object is passed for the area.
 				_ = (ButtonBarGroup)obj;
 				ButtonBarFormatStyle fmt = GetFormatStyle(area, obj);
-				return fmt.GetBrush(clientArea);
+				return fmt.GetBackBrush(clientArea);
 			}
 			return null;
 		}
@@ -657,8 +657,8 @@ namespace Janus.Windows.ButtonBar
 				fmpLayoutVSGroup = fmtLayoutStyle.Merge(fmtHeaderStyle);
 				ButtonBarFormatStyle fmtLayoutGroupHeader = fmpLayoutVSGroup.Merge(grp.FormatStyle);
 				this.DrawGroup(g, grp, grp.Bounds, fmtLayoutGroupHeader, false);
-				fmtLayoutGroupHeader.UndoChanges();
-				fmpLayoutVSGroup.UndoChanges();
+				fmtLayoutGroupHeader.DisposeResources();
+				fmpLayoutVSGroup.DisposeResources();
 			} else {
 				ButtonBarFormatStyle fmtLayoutMainItems = fmtLayoutStyle.Merge(fmtItemStyle);
 				fmtLayoutMainItems = fmtLayoutMainItems.Merge(grp.ItemsFormatStyle);
@@ -680,9 +680,9 @@ namespace Janus.Windows.ButtonBar
 						rgn.Dispose();
 						rgn = new Region(rect);
 						g.Clip = rgn;
-						this.DrawControlBackground(g, rect, fmtLayoutMainItems.GetBackColorBrush(rect), clientArea);
+						this.DrawControlBackground(g, rect, fmtLayoutMainItems.GetBackBrush(rect), clientArea);
 					} else {
-						this.DrawControlBackground(g, clientArea, fmtLayoutMainItems.GetBackColorBrush(clientArea), clientArea);
+						this.DrawControlBackground(g, clientArea, fmtLayoutMainItems.GetBackBrush(clientArea), clientArea);
 					}
 					g.Clip = clipRegion;
 					if (rgn != null) {
@@ -697,11 +697,11 @@ namespace Janus.Windows.ButtonBar
 						DrawSmallIconDetails(g, itm, fmtStyleItem, false);
 					}
 
-					fmtStyleItem.UndoChanges();
+					fmtStyleItem.DisposeResources();
 				}
-				fmtLayoutMainItems.UndoChanges();
+				fmtLayoutMainItems.DisposeResources();
 			}
-			fmtLayoutStyle.UndoChanges();
+			fmtLayoutStyle.DisposeResources();
 		}
 
 		private void DrawGroup(Graphics g, ButtonBarGroup group, Rectangle rect, 
@@ -903,7 +903,7 @@ namespace Janus.Windows.ButtonBar
 				scrollHelper.DrawVSGroup(g, rect, rcText, brRTmp, f,
 					group.Text, bChecked, paintWhite, 
 					groupImg, group.Icon ,bEnabled, alignStringFormat,
-					actualFmtStyle.GetTextBrush(), rotation, drawText,
+					actualFmtStyle.ForeBrush, rotation, drawText,
 					gradientRenderingStyle, borderFlags);
 				
 				
@@ -921,8 +921,8 @@ namespace Janus.Windows.ButtonBar
 			} else {
 				if (drawText) {
 					if (bEnabled == true) {
-						if (actualFmtStyle.GetTextBrush() != null) {
-							g.DrawString(group.Text, f, actualFmtStyle.GetTextBrush(), brRTmp, alignStringFormat);
+						if (actualFmtStyle.ForeBrush != null) {
+							g.DrawString(group.Text, f, actualFmtStyle.ForeBrush, brRTmp, alignStringFormat);
 						}
 					} else {
 						brRTmp.Offset(1, 1);
@@ -953,7 +953,7 @@ namespace Janus.Windows.ButtonBar
 				// be inside RectangleInner.
 				if (activeGroup.View == ButtonBarView.LargeIcons) {
 					// Draw the group's inner items again
-					Invalidate(item.TextRectangle);
+					Invalidate(item.TextBounds);
 				}
 				Update();
 			}
@@ -1016,7 +1016,7 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarFormatStyle fmtGroup = groupsBackgroundFormatStyle.Merge(GroupsBackgroundFormatStyle);
 			ButtonBarFormatStyle fmtSelectedGroup = fmtGroup.Merge(SelectedGroup.BackgroundFormatStyle);
 
-			this.DrawControlBackground(g, rect, fmtSelectedGroup.GetBackColorBrush(rect), workArea);
+			this.DrawControlBackground(g, rect, fmtSelectedGroup.GetBackBrush(rect), workArea);
 		}
 
 		private void DrawControlBackground(Graphics g, Rectangle rect, Brush bkgnd, Rectangle workArea) 

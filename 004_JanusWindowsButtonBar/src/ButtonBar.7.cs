@@ -237,7 +237,7 @@ namespace Janus.Windows.ButtonBar
 			// painting runs only while handled is false.
 			bool onlyHandleOwnerDrawnArea = a(OwnerDrawnArea.GroupHeader);
 
-			ButtonBarFormatStyle r4 = style.a(groupsFormatStyle);
+			ButtonBarFormatStyle r4 = style.Merge(groupsFormatStyle);
 
 			foreach (ButtonBarGroup group in groups)
 			{
@@ -251,7 +251,7 @@ namespace Janus.Windows.ButtonBar
 					continue;
 
 				// The group's own FormatStyle is layered over the shared header style r4.
-				ButtonBarFormatStyle r8 = r4.a(group.FormatStyle);
+				ButtonBarFormatStyle r8 = r4.Merge(group.FormatStyle);
 
 				if (onlyHandleOwnerDrawnArea)
 				{
@@ -265,11 +265,11 @@ namespace Janus.Windows.ButtonBar
 				// A per-group style is passed to d() only when it differs from r4, so the shared
 				// header style survives the loop. r4 is handled the same way after the loop.
 				if (r8 != r4)
-					r8.d();
+					r8.DisposeResources();
 			}
 
 			if (r4 != style)
-				r4.d();
+				r4.DisposeResources();
 		}
 
 		/// <summary>
@@ -301,14 +301,14 @@ namespace Janus.Windows.ButtonBar
 			onlyHandleOwnerDrawnItems = a(OwnerDrawnArea.Items);
 
 			//Styles
-			ButtonBarFormatStyle groupStyle = style.a(groupsBackgroundFormatStyle);
-			groupStyle = groupStyle.a(SelectedGroup.BackgroundFormatStyle);
+			ButtonBarFormatStyle groupStyle = style.Merge(groupsBackgroundFormatStyle);
+			groupStyle = groupStyle.Merge(SelectedGroup.BackgroundFormatStyle);
 
 			ButtonBarFormatStyle itemGroupFormatStyle = new ButtonBarFormatStyle(itemsFormatStyle);
 			if (itemGroupFormatStyle.ForeColor.IsEmpty)
 				itemGroupFormatStyle.ForeColor = style.ForeColor;
 
-			ButtonBarFormatStyle groupItemsFormatStyle = itemGroupFormatStyle.a(SelectedGroup.ItemsFormatStyle);
+			ButtonBarFormatStyle groupItemsFormatStyle = itemGroupFormatStyle.Merge(SelectedGroup.ItemsFormatStyle);
 
 			//Draw background space for items.
 			//If the control is Fixed don't take into account the navigation toolbars
@@ -336,7 +336,7 @@ namespace Janus.Windows.ButtonBar
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, rec, groupStyle.b(rec), clipRectangle);
+					a(grfx, rec, groupStyle.GetBackBrush(rec), clipRectangle);
 				myReg.Dispose();
 				// The clip is set back to clientArea before any item is drawn, so items never paint past
 				// clientArea even though the background did.
@@ -352,7 +352,7 @@ namespace Janus.Windows.ButtonBar
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, clientArea, groupStyle.b(clientArea), clipRectangle);
+					a(grfx, clientArea, groupStyle.GetBackBrush(clientArea), clipRectangle);
 			}
 
 			// The background's handled value must not carry over into the item loops.
@@ -380,7 +380,7 @@ namespace Janus.Windows.ButtonBar
 					if (itemRect.IsEmpty)
 						continue;
 
-					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.a(item.FormatStyle);
+					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.Merge(item.FormatStyle);
 
 					if (onlyHandleOwnerDrawnItems)
 					{
@@ -392,7 +392,7 @@ namespace Janus.Windows.ButtonBar
 						a(grfx, item, item.Boundaries, itemStyle, true);
 
 					if (itemStyle != groupItemsFormatStyle)
-						itemStyle.d();
+						itemStyle.DisposeResources();
 				}
 			}
 			else
@@ -413,7 +413,7 @@ namespace Janus.Windows.ButtonBar
 					if (itemRect.IsEmpty)
 						continue;
 
-					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.a(item.FormatStyle);
+					ButtonBarFormatStyle itemStyle = groupItemsFormatStyle.Merge(item.FormatStyle);
 
 					if (onlyHandleOwnerDrawnItems)
 					{
@@ -425,16 +425,16 @@ namespace Janus.Windows.ButtonBar
 						a(grfx, item, itemStyle, true);
 
 					if (itemStyle != groupItemsFormatStyle)
-						itemStyle.d();
+						itemStyle.DisposeResources();
 				}
 			}
 
 			//Destroy style objects
 			if (groupItemsFormatStyle != itemGroupFormatStyle)
-				groupItemsFormatStyle.d();
+				groupItemsFormatStyle.DisposeResources();
 
 			if (itemGroupFormatStyle != style)
-				itemGroupFormatStyle.d();
+				itemGroupFormatStyle.DisposeResources();
 			//Bring back clipping
 			grfx.Clip = oldClip;
 			myReg.Dispose();
@@ -684,12 +684,12 @@ namespace Janus.Windows.ButtonBar
 		{
 			// A style already at p is left untouched. Any VisualStyle other than Office2003 maps
 			// to the Office2000 ButtonBarStyle.
-			if (s.le != p)
+			if (s.visualStyle != p)
 			{
 				if (p == VisualStyle.Office2003)
-					s.a(ButtonBarStyle.Office2003);
+					s.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
 				else
-					s.a(ButtonBarStyle.Office2000);
+					s.ApplyButtonBarStyle(ButtonBarStyle.Office2000);
 			}
 		}
 		#endregion
@@ -760,7 +760,7 @@ namespace Janus.Windows.ButtonBar
 			#region Paint the background
 
 			//Draw the background space
-			if (this.a(ThemedArea.Background))
+			if (this.IsThemed(ThemedArea.Background))
 			{
 				// scrollHelper is created once, from the first four images of internalImageList, and reused by the border
 				// and item painting.
@@ -792,7 +792,7 @@ namespace Janus.Windows.ButtonBar
 					grfx.FillRectangle(backgroundBrush, clipRectangle);
 					// In this branch the brush comes from s, so s.d() is called rather than
 					// disposing the brush directly.
-					s.d();
+					s.DisposeResources();
 				}
 			}
 			#endregion
@@ -802,7 +802,7 @@ namespace Janus.Windows.ButtonBar
 			workArea = rec;
 
 			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
-			if (this.a(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
+			if (this.IsThemed(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (scrollHelper == null)
 					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
@@ -858,7 +858,7 @@ namespace Janus.Windows.ButtonBar
 			rec = base.ClientRectangle;
 			workArea = rec;
 
-			if (this.a(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
+			if (this.IsThemed(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
@@ -881,7 +881,7 @@ namespace Janus.Windows.ButtonBar
 			}
 
 			workArea = rec;
-			ControlAreaStyle.d();
+			ControlAreaStyle.DisposeResources();
 		}
 		#endregion
 		#endregion
@@ -1011,10 +1011,10 @@ namespace Janus.Windows.ButtonBar
 					visualStyle = value;
 					if (visualStyle == VisualStyle.Office2003)
 					{
-						SelectedItemFormatStyle.a(ButtonBarStyle.Office2003);
-						HoverItemFormatStyle.a(ButtonBarStyle.Office2003);
-						GroupsFormatStyle.a(ButtonBarStyle.Office2003);
-						hoverGroupFormatStyle.a(ButtonBarStyle.Office2003);
+						SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+						HoverItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+						GroupsFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
+						hoverGroupFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.Office2003);
 					}
 					else
 					{
@@ -1022,10 +1022,10 @@ namespace Janus.Windows.ButtonBar
 						// stays in style for later non-Office2003 settings.
 						if (style == ButtonBarStyle.Office2003)
 							style = ButtonBarStyle.Office2000;
-						SelectedItemFormatStyle.a(style);
-						HoverItemFormatStyle.a(style);
-						GroupsFormatStyle.a(style);
-						hoverGroupFormatStyle.a(style);
+						SelectedItemFormatStyle.ApplyButtonBarStyle(style);
+						HoverItemFormatStyle.ApplyButtonBarStyle(style);
+						GroupsFormatStyle.ApplyButtonBarStyle(style);
+						hoverGroupFormatStyle.ApplyButtonBarStyle(style);
 					}
 
 					a(false);
@@ -1081,7 +1081,7 @@ namespace Janus.Windows.ButtonBar
 
 			// Despite its name, this holds a(ThemedArea.Items). When true, the frame is painted
 			// through scrollHelper or TooltipThemePainter instead of through it.
-			bool onlyHandleOwnerDrawnArea = a(ThemedArea.Items);
+			bool onlyHandleOwnerDrawnArea = IsThemed(ThemedArea.Items);
 			// An item counts as enabled only if the item, the control and the selected group are
 			// all enabled. A disabled item never gets the selected or focused style.
 			bool itemEnabled = item.Enabled && Enabled && activeGroup.Enabled;
@@ -1106,13 +1106,13 @@ namespace Janus.Windows.ButtonBar
 
 			if (item.state == ItemState.Selected && itemEnabled)
 			{
-				aux2 = itemStyleToUse.a(selectedItemFormatStyle);
+				aux2 = itemStyleToUse.Merge(selectedItemFormatStyle);
 				hasUser32 = true;
 				itemSelected = true;
 			}
 			else if (item.state == ItemState.Focus && itemEnabled)
 			{
-				aux2 = itemStyleToUse.a(hoverItemFormatStyle);
+				aux2 = itemStyleToUse.Merge(hoverItemFormatStyle);
 				itemFocused = true;
 			}
 			else if (item.state == ItemState.SelectedFocus)
@@ -1121,10 +1121,10 @@ namespace Janus.Windows.ButtonBar
 				{
 					// A disabled item in SelectedFocus sets no flags and keeps itemStyleToUse, so
 					// it paints like an unselected item.
-					ButtonBarFormatStyle aux3 = itemStyleToUse.a(selectedItemFormatStyle);
-					aux2 = itemStyleToUse.a(hoverItemFormatStyle);
+					ButtonBarFormatStyle aux3 = itemStyleToUse.Merge(selectedItemFormatStyle);
+					aux2 = itemStyleToUse.Merge(hoverItemFormatStyle);
 					if (aux2 != aux3)
-						aux3.d();
+						aux3.DisposeResources();
 					itemFocused = true;
 					hasUser32 = true;
 					itemSelected = true;
@@ -1206,7 +1206,7 @@ namespace Janus.Windows.ButtonBar
 			// d() is called only when aux2 was derived here, so the caller's itemStyleToUse is
 			// never passed to it.
 			if (aux2 != itemStyleToUse)
-				aux2.d();
+				aux2.DisposeResources();
 		}
 		#endregion
 
@@ -1227,7 +1227,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// This method disposes stringFormat. Callers must not use it after the call.
 			stringFormat.LineAlignment = StringAlignment.Center;
-			System.Drawing.Font textFont = groupStyle.a(Font);
+			System.Drawing.Font textFont = groupStyle.GetFont(Font);
 
 			if (!group.Enabled)
 			{
@@ -1245,9 +1245,9 @@ namespace Janus.Windows.ButtonBar
 			{
 				// Enabled text is drawn only when the style yields a brush. Otherwise nothing is
 				// drawn.
-				if (groupStyle.b() != null)
+				if (groupStyle.ForeBrush != null)
 				{
-					grfx.DrawString(group.Text, textFont, groupStyle.b(), (RectangleF)textRectangle, stringFormat);
+					grfx.DrawString(group.Text, textFont, groupStyle.ForeBrush, (RectangleF)textRectangle, stringFormat);
 				}
 			}
 			stringFormat.Dispose();
@@ -1277,7 +1277,7 @@ namespace Janus.Windows.ButtonBar
 
 			System.Drawing.Rectangle textRectangle = item.TextBounds;
 			System.Drawing.StringFormat stringFormat = new System.Drawing.StringFormat();
-			System.Drawing.Font textFont = itemFormatStyle.a(Font);
+			System.Drawing.Font textFont = itemFormatStyle.GetFont(Font);
 
 			stringFormat.Alignment = StringAlignment.Center;
 			stringFormat.Trimming = StringTrimming.EllipsisCharacter;
@@ -1295,9 +1295,9 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				if (itemFormatStyle.b() != null)
+				if (itemFormatStyle.ForeBrush != null)
 				{
-					grfx.DrawString(item.Text, textFont, itemFormatStyle.b(), (RectangleF)textRectangle, stringFormat);
+					grfx.DrawString(item.Text, textFont, itemFormatStyle.ForeBrush, (RectangleF)textRectangle, stringFormat);
 				}
 			}
 			stringFormat.Dispose();
@@ -1318,9 +1318,9 @@ namespace Janus.Windows.ButtonBar
 			// The hover and selected styles are reapplied from their lf values so they pick up the
 			// new system colours. Invalidate(true) repaints child controls too.
 			base.OnSystemColorsChanged(e);
-			HoverGroupFormatStyle.a(hoverGroupFormatStyle.lf);
-			HoverItemFormatStyle.a(HoverItemFormatStyle.lf);
-			SelectedItemFormatStyle.a(SelectedItemFormatStyle.lf);
+			HoverGroupFormatStyle.ApplyButtonBarStyle(hoverGroupFormatStyle.buttonBarStyle);
+			HoverItemFormatStyle.ApplyButtonBarStyle(HoverItemFormatStyle.buttonBarStyle);
+			SelectedItemFormatStyle.ApplyButtonBarStyle(SelectedItemFormatStyle.buttonBarStyle);
 			base.Invalidate(true);
 		}
 		#endregion

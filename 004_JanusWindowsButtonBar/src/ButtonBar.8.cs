@@ -129,7 +129,7 @@ namespace Janus.Windows.ButtonBar
                 ButtonBarFormatStyle auxStyle = style.Merge(this.selectedItemFormatStyle);
                 itemStyle = auxStyle.Merge(this.hoverItemFormatStyle);
                 if (auxStyle != itemStyle)
-                    auxStyle.ReleaseResources();
+                    auxStyle.DisposeResources();
                 drawHot = true; drawSelected = true; drawSelected1 = true;
             }
 
@@ -227,7 +227,7 @@ namespace Janus.Windows.ButtonBar
 
             TxtFormat.LineAlignment = StringAlignment.Center;
             
-            Font f = itemStyle.GetFormat(Font);
+            Font f = itemStyle.GetFont(Font);
             // Text stays on one line and ends in an ellipsis when it doesn't fit the rectangle.
             TxtFormat.FormatFlags = StringFormatFlags.NoWrap;
             TxtFormat.Trimming = StringTrimming.EllipsisCharacter;
@@ -236,8 +236,8 @@ namespace Janus.Windows.ButtonBar
                 if (imageEnabled)
                 {
                     // A style with no fore brush draws no text at all.
-                    if (itemStyle.GetForeBrush() != null)
-                        graphics.DrawString(item.Text, f, itemStyle.GetForeBrush(),
+                    if (itemStyle.ForeBrush != null)
+                        graphics.DrawString(item.Text, f, itemStyle.ForeBrush,
                             txtRect, TxtFormat);
                 }
                 else
@@ -472,7 +472,7 @@ namespace Janus.Windows.ButtonBar
         {
             ButtonBarFormatStyle style = new ButtonBarFormatStyle();
             // New styles take the effective alpha modes, with Empty already resolved to AlphaMode.
-            style.Apply(this.alpha, this.GetBackColorAlphaMode(), this.GetForeColorAlphaMode());
+            style.SetAlpha(this.alpha, this.GetBackColorAlphaMode(), this.GetForeColorAlphaMode());
             style.BackColor = this.BackColor;
             style.ForeColor = this.ForeColor;
             return style;

@@ -238,11 +238,11 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		public ButtonBar()
 		{
-			// Licence validation comes first, so an invalid licence throws before f() and e() run
-			// or any style is set.
+			// Licence validation comes first, so an invalid licence throws before the components
+			// are made or any style is set.
 			ValidateLicense();
-			f();
-			e();
+			InitializeComponent();
+			InitializeCompontents();
 			// The control is not Selectable, so clicking it or tabbing to it does not move focus
 			// onto it.
 			SetStyle(ControlStyles.Selectable, false);
