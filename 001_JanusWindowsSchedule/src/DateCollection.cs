@@ -88,8 +88,8 @@ namespace Janus.Windows.Schedule
 		internal void _updateResult()
 		{
 			if (this.schy != null) { 
-				this.schy._dirtyResults=true ;
-				this.schy._updateResult() ; 
+				this.schy.datesChanged = true ;
+				this.schy.UpdateVisibleDates() ; 
 			}
 		}
 		/// <summary>
@@ -149,7 +149,7 @@ namespace Janus.Windows.Schedule
 
 		private void _invalidate() 
 		{
-			if (this.schy != null) { this.schy._invalidate() ; }
+			if (this.schy != null) { this.schy.InvalidateDates() ; }
 		}
 	}
 

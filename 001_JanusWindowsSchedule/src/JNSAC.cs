@@ -19,7 +19,7 @@ namespace Janus.Windows.Schedule
 		{
 			InitializeComponents();   
 			solteza_schedule=schedule;
-			solteza_vTextbox.Font=solteza_schedule._Style(null);
+			solteza_vTextbox.Font=solteza_schedule.GetEditorFont(null);
 			if (!useDefaultMenu)
 			{
 				// An empty context menu takes the place of the text box's default menu.
@@ -56,7 +56,7 @@ namespace Janus.Windows.Schedule
 			// Enter finishes the edit instead of adding a new line to the multiline box.
 			if (keyData == Keys.Enter) 
 			{
-				solteza_schedule.EndEntry();
+				solteza_schedule.z();
 			
 				return true;
 			}
@@ -67,15 +67,15 @@ namespace Janus.Windows.Schedule
 			{
 				if (solteza_schedule.AcceptsTab) 
 				{
-					if (solteza_schedule._OverrideTabBehaviour(keyData)) {	return true; }
+					if (solteza_schedule.SelectNextAppRow(keyData)) {	return true; }
 					
-					solteza_schedule.EndEntry();
+					solteza_schedule.z();
 				}
 			}
 			// Escape drops the edited text.
 			if (keyData == Keys.Escape)
 			{
-				solteza_schedule.DiscardAppointmentTextEdit(solteza_Appointment);
+				solteza_schedule.b(solteza_Appointment);
 				return true;
 			}
 		

@@ -33,8 +33,8 @@ namespace Janus.Windows.Schedule
 			this.appointments.DetachAll();
 			this.currentAppointment = null;
 			this.selectedAppointments.a();
-			this.agp = null;
-			this.ago = DateTime.MaxValue;
+			this.reminderAppointment = null;
+			this.nextReminderTime = DateTime.MaxValue;
 
 			// Without a currency manager there is nothing to load.
 			if (this.listManager == null)
@@ -311,7 +311,7 @@ namespace Janus.Windows.Schedule
 
 		private void OnFormatStyleChanged(ScheduleFormatStyle val)
 		{
-			this.aek = val.GetFont(this.DayFont);
+			this.appointmentFont = val.GetFont(this.DayFont);
 		}
 
 		internal void DrawAllDayEventSwitches() 

@@ -151,7 +151,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private bool IsIntervalSelected(DateTime date)
 		{
-			DateTime end = date.AddMinutes(this.intervalMinutes);
+			DateTime end = date.AddMinutes(this.minuteInterval);
 			if (this.selectionRange.Start <= date && this.selectionRange.End > date)
 			{
 				return true;
@@ -210,12 +210,12 @@ namespace Janus.Windows.Schedule
 						{
 							if (this.hideSelection == HideSelection.HighlightInactive)
 							{
-								style = style.CreateNewStyle(this.selectionInactiveStyle);
+								style = style.CreateNewStyle(this.selectedInactiveFormatStyle);
 							}
 						}
 						else
 						{
-							style = style.CreateNewStyle(this.selectionStyle);
+							style = style.CreateNewStyle(this.selectedFormatStyle);
 						}
 					}
 				}
@@ -308,7 +308,7 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					this.outLinePen = new Pen(this.appointmentBorderColor);	
+					this.outLinePen = new Pen(this.appointmentOutLineColor);	
 				}
 			}
 			return outLinePen ;
@@ -350,7 +350,7 @@ namespace Janus.Windows.Schedule
 			// The gray and yellow styles derive from the main style, and the print style derives
 			// from the yellow one. They are passed as main, alternate, work and alternate-work
 			// styles, and all are ended after the loop.
-			ScheduleFormatStyle mainItems = new ScheduleFormatStyle(this.items);
+			ScheduleFormatStyle mainItems = new ScheduleFormatStyle(this.appointmentsFormatStyle);
 			ScheduleFormatStyle alternateGray = mainItems.CreateNewStyle(this.alternateBackColorGray );
 			ScheduleFormatStyle alternateYellow = mainItems.CreateNewStyle(this.alternateBackColorYellow);
 			ScheduleFormatStyle printColors = alternateYellow.CreateNewStyle(this.printColors);
@@ -835,7 +835,7 @@ namespace Janus.Windows.Schedule
 						// gives 55 pixels.
 						Rectangle bounds = new Rectangle(this.ClientRectangle.Left,
 							this.headerControl.Bottom,
-							this.rowHeaderAreaWidth - 5,
+							this.dayAreaLeft - 5,
 							this.TimeNavigatorBottomPos - this.headerControl.Bottom);
 
 						if (bounds.Contains(x, y))
@@ -1156,7 +1156,7 @@ namespace Janus.Windows.Schedule
 			Pen gridPen = null;
 			// The image matrix is built whenever visual styles are enabled, before the theme
 			// check, so the themed pen below has a matrix to use.
-			if (this.visualStylesEnabled && this.imgMatrix == null)
+			if (this.AllowVisualStyles && this.imgMatrix == null)
 			{
 				Bitmap img = new Bitmap(typeof(Schedule),
 					"Janus.Windows.Schedule.Build.Form1.bmp");

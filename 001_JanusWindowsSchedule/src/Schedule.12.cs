@@ -538,7 +538,7 @@ namespace Janus.Windows.Schedule
 							}
 							this.selectedAppointments.Add(sa.sourceAppointment);
 						}
-						this.agh = true;
+						this.dragEnded = true;
 						this.dragMoved = false;
 					}
 					else
@@ -549,7 +549,7 @@ namespace Janus.Windows.Schedule
 						}
 					}
 					// The drag anchor returns to abf.
-					this.dragDate = this.abf;
+					this.dragDate = this.dragAnchorDate;
 					this.layoutDirty = true;
 					this.appointmentsLayoutDirty = true;
 					Invalidate();
@@ -824,7 +824,7 @@ namespace Janus.Windows.Schedule
 		}
 		protected override void OnDoubleClick(EventArgs e)
 		{
-			if (this.age)
+			if (this.headerDragging)
 			{
 				Point point = Cursor.Position;
 				point = PointToClient(point);
@@ -955,7 +955,7 @@ namespace Janus.Windows.Schedule
 			int timerInterval = 50;
 			if (this.view != ScheduleView.DayView)
 			{
-				if (this.showOwnersHeader && this.ag() && (this.acs & AllowAppointmentDrag.OwnerChange) != 0
+				if (this.showOwnersHeader && this.ag() && (this.allowAppointmentDrag & AllowAppointmentDrag.OwnerChange) != 0
 					&& this.ownerHeaderBounds.Contains(positionToCheck))
 				{
 					isNeedToScroll = true;
@@ -1241,7 +1241,7 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						dt = dt.Add(this.abe);
+						dt = dt.Add(this.dragOffset);
 						object sii = null;
 						if (this.ag())
 						{

@@ -158,7 +158,7 @@ namespace Janus.Windows.Schedule
 				// the drag started with, so an appointment at 14:30 dropped on another day still
 				// starts at 14:30.
 				dragDate = date.Date;
-				if (dragOperation == DragOperation.Move)
+				if (dragType == DragType.Move)
 				{
 					date = dragDate.Add(dragStartTime.TimeOfDay);
 				}

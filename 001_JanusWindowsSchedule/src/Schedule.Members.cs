@@ -524,6 +524,26 @@ namespace Janus.Windows.Schedule
 			get { return JNSAV.a(); }
 		}
 
+		internal bool IsGrouped() { return this.GroupsByOwner(); }
+
+		internal void RefreshView()
+		{
+			this.Invalidate();
+		}
+
+		/// <summary>The bottom of the time navigator's column.</summary>
+		internal int TimeNavigatorBottomPos
+		{
+			get { return this.ClientRectangle.Bottom; }
+		}
+
+		/// <summary>The font of the in-place appointment text editor.</summary>
+		internal Font GetEditorFont(ScheduleFormatStyle style)
+		{
+			ScheduleFormatStyle used = style == null ? this.AppointmentsFormatStyle : style;
+			return used == null ? this.Font : used.GetFont(this.Font);
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{
