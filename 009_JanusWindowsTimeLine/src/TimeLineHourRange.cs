@@ -20,6 +20,23 @@ namespace Janus.Windows.TimeLine
 		private bool isWorkingTime = true;
 		private object tagValue;
 
+		/// <summary>
+		/// Initializes a new instance of the TimeLineHourRange class.
+		/// </summary>
+		public TimeLineHourRange()
+		{
+		}
+
+		/// <summary>
+		/// Initializes a new instance of the TimeLineHourRange class for the given days and hours.
+		/// </summary>
+		public TimeLineHourRange(DayOfWeek dayOfWeek, TimeSpan startTime, TimeSpan endTime)
+		{
+			this.dayOfWeek = dayOfWeek;
+			this.startTime = startTime;
+			this.endTime = endTime;
+		}
+
 		string IJanusXmlLayoutsSupport.Identifier
 		{
 			get { return key; }

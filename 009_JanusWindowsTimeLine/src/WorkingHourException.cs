@@ -114,7 +114,7 @@ namespace Janus.Windows.TimeLine
 		private void NotifyCollection()
 		{
 			if (collection != null)
-				collection.a();
+				collection.OnCollectionChanged();
 		}
 
 		TimeLine JNSAK.TimeLine

@@ -40,7 +40,7 @@ namespace Janus.Windows.TimeLine
 				// InnerList bypasses OnInsertComplete, so the owner is set here by hand and no
 				// invalidation fires for each item.
 				this.InnerList.Add(e);
-				e.schema = this;
+				e.collection = this;
 				i++;
 				value = info["WorkingHourException" + i];
 			}
@@ -98,7 +98,7 @@ namespace Janus.Windows.TimeLine
 			{
 				throw new ArgumentNullException();
 			}
-			if (exception.schema != null)
+			if (exception.collection != null)
 			{
 				if (exception.TimeLine != this.timeLine)
 				{
@@ -135,14 +135,14 @@ namespace Janus.Windows.TimeLine
 		{
 			WorkingHourException exception = (WorkingHourException)value;
 			// Detaching the owner lets the exception be added again later.
-			exception.schema = null;
+			exception.collection = null;
 			OnCollectionChanged();
 		}
 
 		protected override void OnInsertComplete(int index, object value)
 		{
 			WorkingHourException exception = (WorkingHourException)value;
-			exception.schema = this;
+			exception.collection = this;
 			OnCollectionChanged();
 		}
 
