@@ -753,7 +753,7 @@ namespace Janus.Windows.TimeLine
                     if (this.TimeLine != null)
                     {
                         this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetStartTimeMember(), value);
-                        this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
+                        this.TimeLine.ProcessItemChange(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.StartTime);
                 }
@@ -809,7 +809,7 @@ namespace Janus.Windows.TimeLine
                     if (this.TimeLine != null)
                     {
                         this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetEndTimeMember(), value);
-                        this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
+                        this.TimeLine.ProcessItemChange(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.EndTime);
                 }
@@ -845,7 +845,7 @@ namespace Janus.Windows.TimeLine
                     if (this.TimeLine != null)
                     {
                         this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetTextMember(), value);
-                        this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
+                        this.TimeLine.ProcessItemChange(this.list, this, EditType.Change);
                     }
                     this.OnItemChanged(ItemChange.Text);
                 }
@@ -990,7 +990,7 @@ namespace Janus.Windows.TimeLine
             if (this.TimeLine != null)
             {             
                 this.TimeLine.SetItemFieldValue(this, this.TimeLine.GetEndTimeMember(), endTime);
-                this.TimeLine.OnItemsEdited(this.list, this, EditType.Change);
+                this.TimeLine.ProcessItemChange(this.list, this, EditType.Change);
             }
     
             this.OnItemChanged(itemChange);

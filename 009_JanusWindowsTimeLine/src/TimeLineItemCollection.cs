@@ -64,7 +64,7 @@ namespace Janus.Windows.TimeLine
 
 				// The add is reported to the control before the item's properties are
 				// deserialized, so the control sees an item that is still empty.
-				this.timeLine.SetDirtyProperty(this, item, EditType.Add);
+				this.timeLine.ProcessItemChange(this, item, EditType.Add);
 				property.DeserializeObject(item);
 				this.timeLine.DeserializeItemLayout(item, property.GetLayoutReader());
 
@@ -168,7 +168,7 @@ namespace Janus.Windows.TimeLine
 			if (timeLine == null || !isPublic)
 				return true;
 
-			return timeLine.DoAllowItemUpdate(item);
+			return timeLine.CanAddItem(item);
 		}
 
 		private bool DoBeforeRemoveItem(Janus.Windows.TimeLine.TimeLineItem item)
@@ -176,13 +176,13 @@ namespace Janus.Windows.TimeLine
 			if (timeLine == null || !isPublic)
 				return true;
 
-			return timeLine.DoBeforeRemoveItem(item);
+			return timeLine.CanRemoveItem(item);
 		}
 
 		private void DoAfterRemoveItem(Janus.Windows.TimeLine.TimeLineItem item)
 		{
 			if (timeLine != null)
-				timeLine.DoAfterRemoveItem(item);
+				timeLine.RaiseItemRemoved(item);
 		}
 
 		private void DoBeforeAddItem(Janus.Windows.TimeLine.TimeLineItem item)
@@ -414,7 +414,7 @@ namespace Janus.Windows.TimeLine
 		/// <param name="editType">The edit type.</param>
 		internal void DoSetDirty(Janus.Windows.TimeLine.TimeLineItem item, EditType editType)
 		{
-			this.timeLine.SetDirtyProperty(this, item, editType);
+			this.timeLine.ProcessItemChange(this, item, editType);
 		}
 		
 		/// <summary>
