@@ -1400,3 +1400,1425 @@ DELETE FROM tblReportCriteria
 DELETE FROM tblABookLocation WHERE ABookUniqueCode_FK NOT IN (SELECT ABookUniqueCode_FK FROM tblUserSecurity WHERE ABookUniqueCode_FK IS NOT NULL)
 DELETE FROM tblAddressBook WHERE ABookUniqueCode NOT IN (SELECT ABookUniqueCode_FK FROM tblUserSecurity WHERE ABookUniqueCode_FK IS NOT NULL)
 GO
+
+-- Report data (usp_Crystal_*): the tables of the report DataSets in 011 TalneVio (dsGeneralReports, dsTransactions,
+-- dsTransactionsList, dsReportImage), column for column where the tables hold the value. The report wizard sends an
+-- empty list or 'ALLSELECTED' for "no choice"; either filters nothing. Each plain report runs its _Teams form with
+-- the team list 0. Deal types: 1 financing, 2 brokerage, 3 leasing.
+
+-- The deals a deal report covers, by the wizard's choices (used by the deal reports below, which fill #d with it):
+-- the user's own deals (@MyTransactions, by address book codes @ABookUCs), private properties (@CanView),
+-- unapproved brokerage deals (@CanApprove), deal types, current status, a status reached within dates, the date of
+-- the current status, property classification, house type, city and state, main contact, salespeople (or those
+-- who share the commission, @SalespeopleVsCommissionSplitters 2), banks quoting, expected closing date and teams.
+CREATE PROCEDURE usp_Crystal_ReportDeals
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate datetime = NULL,
+	@StatusToDate datetime = NULL,
+	@CurrentStatusFromDate datetime = NULL,
+	@CurrentStatusToDate datetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom datetime = NULL,
+	@ExpectedClosingDateTo datetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@TeamString varchar(4000) = '0'
+AS
+SET NOCOUNT ON
+SET @ABookUCs = ISNULL(@ABookUCs, '')
+SET @TeamString = ISNULL(@TeamString, '0')
+IF ISNULL(@DealTypeString, '') = 'ALLSELECTED' SET @DealTypeString = ''
+IF ISNULL(@StatusCodeString, '') = 'ALLSELECTED' SET @StatusCodeString = ''
+IF ISNULL(@StatusCodeChangedToString, '') = 'ALLSELECTED' SET @StatusCodeChangedToString = ''
+IF ISNULL(@ClassificationString, '') = 'ALLSELECTED' SET @ClassificationString = ''
+IF ISNULL(@SelectedMainContact, '') = 'ALLSELECTED' SET @SelectedMainContact = ''
+IF ISNULL(@SelectedSalespeople, '') = 'ALLSELECTED' SET @SelectedSalespeople = ''
+IF ISNULL(@PropHouseTypes, '') = 'ALLSELECTED' SET @PropHouseTypes = ''
+IF ISNULL(@Banks, '') = 'ALLSELECTED' SET @Banks = ''
+IF ISNULL(@Cities, '') = 'ALLSELECTED' SET @Cities = ''
+IF ISNULL(@States, '') = 'ALLSELECTED' SET @States = ''
+SET @Cities = REPLACE(ISNULL(@Cities, ''), ', ', ',')
+SET @States = REPLACE(ISNULL(@States, ''), ', ', ',')
+SELECT D.DealUC
+FROM tblDeal D
+INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+WHERE ISNULL(D.Deleted, 0) = 0 AND ISNULL(P.PropertyDeleted, 0) = 0
+	AND COALESCE(DF.DealFinancingArchived, DB.DealBrokerageArchived, DL.DealLeasingArchived, 0) = 0
+	AND (ISNULL(@MyTransactions, 0) = 0 OR EXISTS (SELECT * FROM tblDealRelatedSalespeople DS WHERE DS.DealRelatedSalespeopleDealUC_FK = D.DealUC
+		AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + @ABookUCs + ',') > 0))
+	AND (ISNULL(@CanView, 0) = 1 OR ISNULL(P.PropertyPrivate, 0) = 0
+		OR EXISTS (SELECT * FROM tblDealRelatedSalespeople DS WHERE DS.DealRelatedSalespeopleDealUC_FK = D.DealUC
+			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + @ABookUCs + ',') > 0))
+	AND (ISNULL(@CanApprove, 0) = 1 OR D.ApprovalStatus = 3 OR D.DealType_FK IN (1, 3)
+		OR EXISTS (SELECT * FROM tblDealRelatedSalespeople DS WHERE DS.DealRelatedSalespeopleDealUC_FK = D.DealUC
+			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + @ABookUCs + ',') > 0))
+	AND (ISNULL(@DealTypeString, '') = '' OR CHARINDEX(',' + CAST(D.DealType_FK AS varchar(20)) + ',', ',' + @DealTypeString + ',') > 0)
+	AND (ISNULL(@StatusCodeString, '') = '' OR CHARINDEX(',' + CAST(COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK,
+		DL.DealLeasingStatusUC_FK) AS varchar(20)) + ',', ',' + @StatusCodeString + ',') > 0)
+	AND ((ISNULL(@StatusCodeChangedToString, '') = '' AND @StatusFromDate IS NULL AND @StatusToDate IS NULL)
+		OR EXISTS (SELECT * FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC
+			AND (ISNULL(@StatusCodeChangedToString, '') = ''
+				OR CHARINDEX(',' + CAST(H.StatusHistoryStatusUC_FK AS varchar(20)) + ',', ',' + @StatusCodeChangedToString + ',') > 0)
+			AND (@StatusFromDate IS NULL OR H.StatusHistoryDateTimeEntered >= @StatusFromDate)
+			AND (@StatusToDate IS NULL OR H.StatusHistoryDateTimeEntered < DATEADD(day, 1, @StatusToDate))))
+	AND (@CurrentStatusFromDate IS NULL
+		OR (SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) >= @CurrentStatusFromDate)
+	AND (@CurrentStatusToDate IS NULL
+		OR (SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) < DATEADD(day, 1, @CurrentStatusToDate))
+	AND (ISNULL(@ClassificationString, '') = ''
+		OR CHARINDEX(',' + CAST(P.PropertyClassificationUC_FK AS varchar(20)) + ',', ',' + @ClassificationString + ',') > 0)
+	AND (ISNULL(@PropHouseTypes, '') = '' OR CHARINDEX(',' + CAST(P.PropertyHouseType AS varchar(20)) + ',', ',' + @PropHouseTypes + ',') > 0)
+	AND (@Cities = '' OR CHARINDEX(',' + ISNULL(P.PropertyCity, '') + ',', ',' + @Cities + ',') > 0)
+	AND (@States = '' OR CHARINDEX(',' + ISNULL(P.PropertyState, '') + ',', ',' + @States + ',') > 0)
+	AND (ISNULL(@SelectedMainContact, '') = '' OR EXISTS (SELECT * FROM tblDealRelatedContacts C WHERE C.DealRelatedContactsDealUC_FK = D.DealUC
+		AND C.DealRelatedContactsIsMain = 1
+		AND CHARINDEX(',' + CAST(C.DealRelatedContactsABookUC_FK AS varchar(20)) + ',', ',' + @SelectedMainContact + ',') > 0))
+	AND (ISNULL(@AllSalespeopleSelected, 0) = 1 OR ISNULL(@SelectedSalespeople, '') = ''
+		OR (ISNULL(@SalespeopleVsCommissionSplitters, 1) <> 2 AND EXISTS (SELECT * FROM tblDealRelatedSalespeople DS
+			WHERE DS.DealRelatedSalespeopleDealUC_FK = D.DealUC
+			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + @SelectedSalespeople + ',') > 0))
+		OR (@SalespeopleVsCommissionSplitters = 2 AND EXISTS (SELECT * FROM tblCommissions CM
+			INNER JOIN tblCommissionDetails CD ON CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC
+			WHERE CM.CommissionDealUC_FK = D.DealUC
+			AND CHARINDEX(',' + CAST(CD.CommissionDetailsContactUC_FK AS varchar(20)) + ',', ',' + @SelectedSalespeople + ',') > 0)))
+	AND (ISNULL(@Banks, '') = '' OR EXISTS (SELECT * FROM tblDealFinancingQuote Q WHERE Q.DealFinancingQuoteDealFinancingUC_FK = DF.DealFinancingUC
+		AND CHARINDEX(',' + CAST(Q.DealFinancingQuoteBankUC_FK AS varchar(20)) + ',', ',' + @Banks + ',') > 0))
+	AND (ISNULL(@ExpectedClosingDateSelected, 0) = 0
+		OR (COALESCE(DF.DealFinancingExpectedClosingDate, DB.DealBrokerageExpectedClosingDate) >= ISNULL(@ExpectedClosingDateFrom, '1900-01-01')
+			AND COALESCE(DF.DealFinancingExpectedClosingDate, DB.DealBrokerageExpectedClosingDate) < DATEADD(day, 1, ISNULL(@ExpectedClosingDateTo, '9000-01-01'))))
+	AND (CHARINDEX(',0,', ',' + @TeamString + ',') > 0
+		OR EXISTS (SELECT * FROM tblDealRelatedTeam RT WHERE RT.DealUC_FK = D.DealUC
+			AND CHARINDEX(',' + CAST(RT.TeamUC_FK AS varchar(20)) + ',', ',' + @TeamString + ',') > 0))
+GO
+
+-- The properties a property report covers: private ones (@CanView) only when the user is among their salespeople,
+-- the user's own (@MyTransactions), classification, house type, city, state, main contact, salespeople, the current
+-- status of a deal on them, rent roll units (@IncludeRentRollUnits) and teams.
+CREATE PROCEDURE usp_Crystal_ReportProperties
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@CanView bit = 1,
+	@StatusCodeString varchar(200) = '',
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1,
+	@TeamString varchar(4000) = '0'
+AS
+SET NOCOUNT ON
+SET @ABookUCs = ISNULL(@ABookUCs, '')
+SET @TeamString = ISNULL(@TeamString, '0')
+IF ISNULL(@StatusCodeString, '') = 'ALLSELECTED' SET @StatusCodeString = ''
+IF ISNULL(@ClassificationString, '') = 'ALLSELECTED' SET @ClassificationString = ''
+IF ISNULL(@SelectedMainContact, '') = 'ALLSELECTED' SET @SelectedMainContact = ''
+IF ISNULL(@SelectedSalespeople, '') = 'ALLSELECTED' SET @SelectedSalespeople = ''
+IF ISNULL(@PropHouseTypes, '') = 'ALLSELECTED' SET @PropHouseTypes = ''
+IF ISNULL(@Cities, '') = 'ALLSELECTED' SET @Cities = ''
+IF ISNULL(@States, '') = 'ALLSELECTED' SET @States = ''
+SET @Cities = REPLACE(ISNULL(@Cities, ''), ', ', ',')
+SET @States = REPLACE(ISNULL(@States, ''), ', ', ',')
+SELECT P.PropertyUC
+FROM tblProperty P
+WHERE ISNULL(P.PropertyDeleted, 0) = 0
+	AND (ISNULL(@IncludeRentRollUnits, 0) = 1 OR ISNULL(P.PropertyAutoEntryFromRentRoll, 0) = 0)
+	AND ((ISNULL(@CanView, 0) = 1 AND ISNULL(@MyTransactions, 0) = 0) OR (ISNULL(P.PropertyPrivate, 0) = 0 AND ISNULL(@MyTransactions, 0) = 0)
+		OR EXISTS (SELECT * FROM tblPropertyRelatedSalespeople PS WHERE PS.PropertyRelatedSalespeoplePropertyUC_FK = P.PropertyUC
+			AND CHARINDEX(',' + CAST(PS.PropertyRelatedSalespeopleABookUC_FK AS varchar(20)) + ',', ',' + @ABookUCs + ',') > 0))
+	AND (ISNULL(@StatusCodeString, '') = '' OR EXISTS (SELECT * FROM tblDeal D
+		LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+		LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+		LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+		WHERE D.PropertyUC_FK = P.PropertyUC AND ISNULL(D.Deleted, 0) = 0
+		AND CHARINDEX(',' + CAST(COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK) AS varchar(20)) + ',',
+			',' + @StatusCodeString + ',') > 0))
+	AND (ISNULL(@ClassificationString, '') = ''
+		OR CHARINDEX(',' + CAST(P.PropertyClassificationUC_FK AS varchar(20)) + ',', ',' + @ClassificationString + ',') > 0)
+	AND (ISNULL(@PropHouseTypes, '') = '' OR CHARINDEX(',' + CAST(P.PropertyHouseType AS varchar(20)) + ',', ',' + @PropHouseTypes + ',') > 0)
+	AND (@Cities = '' OR CHARINDEX(',' + ISNULL(P.PropertyCity, '') + ',', ',' + @Cities + ',') > 0)
+	AND (@States = '' OR CHARINDEX(',' + ISNULL(P.PropertyState, '') + ',', ',' + @States + ',') > 0)
+	AND (ISNULL(@SelectedMainContact, '') = ''
+		OR CHARINDEX(',' + CAST(P.PropertyMainContactABookUC_FK AS varchar(20)) + ',', ',' + @SelectedMainContact + ',') > 0)
+	AND (ISNULL(@AllSalespeopleSelected, 0) = 1 OR ISNULL(@SelectedSalespeople, '') = ''
+		OR EXISTS (SELECT * FROM tblPropertyRelatedSalespeople PS WHERE PS.PropertyRelatedSalespeoplePropertyUC_FK = P.PropertyUC
+			AND CHARINDEX(',' + CAST(PS.PropertyRelatedSalespeopleABookUC_FK AS varchar(20)) + ',', ',' + @SelectedSalespeople + ',') > 0))
+	AND (CHARINDEX(',0,', ',' + @TeamString + ',') > 0
+		OR EXISTS (SELECT * FROM tblPropertyRelatedTeam RT WHERE RT.PropertyUC_FK = P.PropertyUC
+			AND CHARINDEX(',' + CAST(RT.TeamUC_FK AS varchar(20)) + ',', ',' + @TeamString + ',') > 0))
+GO
+
+-- Deal by deal (dsTransactionsList.Crystal_DealByDeal): each deal with its property, status, figures, selected
+-- quote, bid or offer, main contact and (with @WithCommissions, where the user may see them) its commission.
+CREATE PROCEDURE usp_Crystal_DealByDeal_Teams
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@TeamString varchar(4000) = '0'
+AS
+SET NOCOUNT ON
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusChangedFromDate, @StatusToDate = @StatusChangedToDate,
+	@CurrentStatusFromDate = @CurrentStatusChangedFromDate, @CurrentStatusToDate = @CurrentStatusChangedToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
+	CAST(CASE WHEN ISNUMERIC(D.FileNumber) = 1 THEN CAST(D.FileNumber AS int) ELSE 0 END AS int) AS OnlyNumericFileNum,
+	D.DealType_FK, D.DealName, @WithCommissions AS WithCommissions, CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC, D.DealUC AS DealUC_FK,
+	CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC, DB.DealBrokerageAskingPrice,
+	S.StatusCode, S.StatusUC, S.StatusOrder,
+	CAST((SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) AS datetime) AS StatusHistoryDateTimeEntered,
+	DF.DealFinancingLoanAmount, Q.DealFinancingQuoteBankName, Q.DealFinancingQuoteAmountRequested, DL.DealLeasingPriceMonthly,
+	DL.DealLeasingPricePSF, LO.DealLeasingOfferOnBehalfOf, BB.DealBrokerageBidBidder, DT.DealTypeDescription,
+	CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
+	PC.PropertyClassificationIsResidential,
+	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedContacts C INNER JOIN tblAddressBook A ON A.ABookUniqueCode = C.DealRelatedContactsABookUC_FK
+		WHERE C.DealRelatedContactsDealUC_FK = D.DealUC AND C.DealRelatedContactsIsMain = 1) AS varchar(255)) AS MainContact,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionBusinessAmount END AS money) AS CommissionBusinessAmount,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionFeePercent END AS money) AS CommissionFeePercent,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionFeeDollar END AS money) AS CommissionFeeDollar,
+	CAST(CASE WHEN V.Visible = 1 THEN (SELECT SUM(CD.CommissionDetailsFeeAmount) FROM tblCommissionDetails CD
+		WHERE CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC) END AS money) AS TotalThirdPartySplits,
+	CAST(1 AS int) AS Token, CAST(COALESCE(DF.DealFinancingExpectedClosingDate, DB.DealBrokerageExpectedClosingDate) AS datetime) AS ExpectedClosing,
+	CAST(CASE WHEN COALESCE(Q.DealFinancingQuoteUC, BB.DealBrokerageBidUC, LO.DealLeasingOfferUC) IS NULL THEN 0 ELSE 1 END AS bit) AS Selected,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionBusinessAmount END AS money) AS BusinessAmount, P.PropertyFileAsName AS PropertyFileASName
+FROM #d X
+INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
+LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+LEFT JOIN tblStatus S ON S.StatusUC = COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK)
+LEFT JOIN tblDealFinancingQuote Q ON Q.DealFinancingQuoteDealFinancingUC_FK = DF.DealFinancingUC AND Q.DealFinancingQuoteSelected = 1
+	AND ISNULL(Q.DealFinancingQuoteDeleted, 0) = 0
+LEFT JOIN tblDealBrokerageBid BB ON BB.DealBrokerageBidDealBrokerageUC_FK = DB.DealBrokerageUC AND BB.DealBrokerageBidSelect = 1
+	AND ISNULL(BB.DealBrokerageBidDeleted, 0) = 0
+LEFT JOIN tblDealLeasingOffer LO ON LO.DealLeasingOfferDealLeasingUC_FK = DL.DealLeasingUC AND LO.DealLeasingOfferSelected = 1
+	AND ISNULL(LO.DealLeasingOfferDeleted, 0) = 0
+LEFT JOIN tblCommissions CM ON CM.CommissionDealUC_FK = D.DealUC AND ISNULL(CM.CommissionDeleted, 0) = 0
+LEFT JOIN (SELECT D2.DealUC, CASE WHEN ISNULL(@WithCommissions, 0) = 1 AND (ISNULL(@CanViewOthersCommissions, 0) = 1
+		OR (ISNULL(@CanViewMyCommissions, 0) = 1 AND EXISTS (SELECT * FROM tblDealRelatedSalespeople DS
+			WHERE DS.DealRelatedSalespeopleDealUC_FK = D2.DealUC
+			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0)))
+		THEN 1 ELSE 0 END AS Visible
+	FROM tblDeal D2) V ON V.DealUC = D.DealUC
+ORDER BY D.DealName
+GO
+
+CREATE PROCEDURE usp_Crystal_DealByDeal
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = ''
+AS
+EXEC usp_Crystal_DealByDeal_Teams @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @UserIDs = @UserIDs, @CanView = @CanView,
+	@CanApprove = @CanApprove, @CanViewMyCommissions = @CanViewMyCommissions, @CanViewOthersCommissions = @CanViewOthersCommissions,
+	@DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString,
+	@StatusChangedFromDate = @StatusChangedFromDate, @StatusChangedToDate = @StatusChangedToDate,
+	@CurrentStatusChangedFromDate = @CurrentStatusChangedFromDate, @CurrentStatusChangedToDate = @CurrentStatusChangedToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters, @PropHouseTypes = @PropHouseTypes,
+	@WithCommissions = @WithCommissions, @AllSalespeopleSelected = @AllSalespeopleSelected, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected, @Cities = @Cities, @States = @States, @TeamString = '0'
+GO
+
+-- The commission splits of the same deals (dsTransactionsList.Crystal_DealByDealSubReport): one row a split, those
+-- of other people only with @CanViewOthersCommissions, the user's own (@ABookUCs) only with @CanViewMyCommissions.
+CREATE PROCEDURE usp_Crystal_DealByDealSubReport_Teams
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@TeamString varchar(4000) = '0'
+AS
+SET NOCOUNT ON
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusChangedFromDate, @StatusToDate = @StatusChangedToDate,
+	@CurrentStatusFromDate = @CurrentStatusChangedFromDate, @CurrentStatusToDate = @CurrentStatusChangedToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT X.DealUC, @WithCommissions AS WithCommissions, @CanViewOthersCommissions AS OtherCommissions, @ABookUCs AS UserUCs,
+	CD.CommissionDetailsFeeAmount, CD.CommissionDetailsFeePercent, A.ABookFileAs AS CommissionContact, CAST(1 AS int) AS Token
+FROM #d X
+INNER JOIN tblCommissions CM ON CM.CommissionDealUC_FK = X.DealUC AND ISNULL(CM.CommissionDeleted, 0) = 0
+INNER JOIN tblCommissionDetails CD ON CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC
+LEFT JOIN tblAddressBook A ON A.ABookUniqueCode = CD.CommissionDetailsContactUC_FK
+WHERE ISNULL(@WithCommissions, 0) = 1
+	AND ((ISNULL(@CanViewOthersCommissions, 0) = 1
+			AND CHARINDEX(',' + CAST(CD.CommissionDetailsContactUC_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') = 0)
+		OR (ISNULL(@CanViewMyCommissions, 0) = 1
+			AND CHARINDEX(',' + CAST(CD.CommissionDetailsContactUC_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0))
+ORDER BY X.DealUC, A.ABookFileAs
+GO
+
+CREATE PROCEDURE usp_Crystal_DealByDealSubReport
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = ''
+AS
+EXEC usp_Crystal_DealByDealSubReport_Teams @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @UserIDs = @UserIDs,
+	@CanView = @CanView, @CanApprove = @CanApprove, @CanViewMyCommissions = @CanViewMyCommissions,
+	@CanViewOthersCommissions = @CanViewOthersCommissions, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusChangedFromDate = @StatusChangedFromDate,
+	@StatusChangedToDate = @StatusChangedToDate, @CurrentStatusChangedFromDate = @CurrentStatusChangedFromDate,
+	@CurrentStatusChangedToDate = @CurrentStatusChangedToDate, @ClassificationString = @ClassificationString,
+	@SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters, @PropHouseTypes = @PropHouseTypes,
+	@WithCommissions = @WithCommissions, @AllSalespeopleSelected = @AllSalespeopleSelected, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected, @Cities = @Cities, @States = @States, @TeamString = '0'
+GO
+
+-- Deal by deal on separate sheets (dsTransactionsList.Crystal_DealByDeal_SeparateSheets): one row a deal and
+-- salesperson; SortBy holds the value of the first key of @GroupByValue (the report's sort string) that each sheet
+-- is for.
+CREATE PROCEDURE usp_Crystal_DealByDeal_SeparateSheets_Teams
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@TeamString varchar(4000) = '0',
+	@GroupByValue varchar(200) = ''
+AS
+SET NOCOUNT ON
+DECLARE @key varchar(200)
+SET @key = ISNULL(@GroupByValue, '')
+IF CHARINDEX(',', @key) > 0 SET @key = LEFT(@key, CHARINDEX(',', @key) - 1)
+SET @key = LTRIM(RTRIM(REPLACE(REPLACE(REPLACE(REPLACE(@key, '[', ''), ']', ''), ' ASC', ''), ' DESC', '')))
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusChangedFromDate, @StatusToDate = @StatusChangedToDate,
+	@CurrentStatusFromDate = @CurrentStatusChangedFromDate, @CurrentStatusToDate = @CurrentStatusChangedToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
+	CAST(CASE WHEN ISNUMERIC(D.FileNumber) = 1 THEN CAST(D.FileNumber AS int) ELSE 0 END AS int) AS OnlyNumericFileNum,
+	D.DealType_FK, D.Deleted, D.DealName, @WithCommissions AS WithCommissions, CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC,
+	D.DealUC AS DealUC_FK, CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC, DB.DealBrokerageAskingPrice,
+	S.StatusCode, S.StatusUC, S.StatusDescription, S.StatusOrder,
+	CAST((SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) AS datetime) AS StatusHistoryDateTimeEntered,
+	DF.DealFinancingLoanAmount, Q.DealFinancingQuoteBankName, DL.DealLeasingPriceMonthly, DL.DealLeasingPricePSF,
+	LO.DealLeasingOfferOnBehalfOf, BB.DealBrokerageBidBidder, DT.DealTypeDescription, P.PropertyFileAsName AS PropertyFileASName,
+	P.PropertyDescription, CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
+	PC.PropertyClassificationIsResidential,
+	MCA.ABookFileAs AS MainContact,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionBusinessAmount END AS money) AS CommissionBusinessAmount,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionFeePercent END AS money) AS CommissionFeePercent,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionFeeDollar END AS money) AS CommissionFeeDollar,
+	CAST(CASE WHEN V.Visible = 1 THEN (SELECT SUM(CD.CommissionDetailsFeeAmount) FROM tblCommissionDetails CD
+		WHERE CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC AND CD.CommissionDetailsContactUC_FK = SP.DealRelatedSalespeopleABookUniqueCode_FK) END AS money)
+		AS CommissionDetailsFeeAmount,
+	CAST(CASE WHEN V.Visible = 1 THEN (SELECT SUM(CD.CommissionDetailsFeePercent) FROM tblCommissionDetails CD
+		WHERE CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC AND CD.CommissionDetailsContactUC_FK = SP.DealRelatedSalespeopleABookUniqueCode_FK) END AS money)
+		AS CommissionDetailsFeePercent,
+	SA.ABookFileAs AS CommissionContact,
+	CAST(CASE WHEN V.Visible = 1 THEN (SELECT SUM(CD.CommissionDetailsFeeAmount) FROM tblCommissionDetails CD
+		WHERE CD.CommissionDetailsCommissionUC_FK = CM.CommissionUC) END AS money) AS TotalThirdPartySplits,
+	CAST(1 AS int) AS Token, CAST(COALESCE(DF.DealFinancingExpectedClosingDate, DB.DealBrokerageExpectedClosingDate) AS datetime) AS ExpectedClosing,
+	CAST(CASE WHEN COALESCE(Q.DealFinancingQuoteUC, BB.DealBrokerageBidUC, LO.DealLeasingOfferUC) IS NULL THEN 0 ELSE 1 END AS bit) AS Selected,
+	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionBusinessAmount END AS money) AS BusinessAmount,
+	CAST(SP.DealRelatedSalespeopleABookUniqueCode_FK AS int) AS SalespersonUC, SA.ABookFileAs AS SalespersonName,
+	CAST(CASE @key WHEN 'SalespersonName' THEN SA.ABookFileAs WHEN 'StatusDescription' THEN S.StatusDescription
+		WHEN 'StatusCode' THEN S.StatusCode WHEN 'DealTypeDescription' THEN DT.DealTypeDescription WHEN 'MainContact' THEN MCA.ABookFileAs
+		WHEN 'PropertyFileASName' THEN P.PropertyFileAsName
+		WHEN 'PropertyAddress' THEN LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, ''))
+		WHEN 'DealName' THEN D.DealName WHEN 'FileNumber' THEN D.FileNumber END AS varchar(255)) AS SortBy
+FROM #d X
+INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
+LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+LEFT JOIN tblStatus S ON S.StatusUC = COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK)
+LEFT JOIN tblDealFinancingQuote Q ON Q.DealFinancingQuoteDealFinancingUC_FK = DF.DealFinancingUC AND Q.DealFinancingQuoteSelected = 1
+	AND ISNULL(Q.DealFinancingQuoteDeleted, 0) = 0
+LEFT JOIN tblDealBrokerageBid BB ON BB.DealBrokerageBidDealBrokerageUC_FK = DB.DealBrokerageUC AND BB.DealBrokerageBidSelect = 1
+	AND ISNULL(BB.DealBrokerageBidDeleted, 0) = 0
+LEFT JOIN tblDealLeasingOffer LO ON LO.DealLeasingOfferDealLeasingUC_FK = DL.DealLeasingUC AND LO.DealLeasingOfferSelected = 1
+	AND ISNULL(LO.DealLeasingOfferDeleted, 0) = 0
+LEFT JOIN tblDealRelatedContacts MC ON MC.DealRelatedContactsDealUC_FK = D.DealUC AND MC.DealRelatedContactsIsMain = 1
+LEFT JOIN tblAddressBook MCA ON MCA.ABookUniqueCode = MC.DealRelatedContactsABookUC_FK
+LEFT JOIN tblCommissions CM ON CM.CommissionDealUC_FK = D.DealUC AND ISNULL(CM.CommissionDeleted, 0) = 0
+LEFT JOIN tblDealRelatedSalespeople SP ON SP.DealRelatedSalespeopleDealUC_FK = D.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0
+LEFT JOIN tblAddressBook SA ON SA.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+LEFT JOIN (SELECT D2.DealUC, CASE WHEN ISNULL(@WithCommissions, 0) = 1 AND (ISNULL(@CanViewOthersCommissions, 0) = 1
+		OR (ISNULL(@CanViewMyCommissions, 0) = 1 AND EXISTS (SELECT * FROM tblDealRelatedSalespeople DS
+			WHERE DS.DealRelatedSalespeopleDealUC_FK = D2.DealUC
+			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0)))
+		THEN 1 ELSE 0 END AS Visible
+	FROM tblDeal D2) V ON V.DealUC = D.DealUC
+ORDER BY D.DealName
+GO
+
+CREATE PROCEDURE usp_Crystal_DealByDeal_SeparateSheets
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusChangedFromDate smalldatetime = NULL,
+	@StatusChangedToDate smalldatetime = NULL,
+	@CurrentStatusChangedFromDate smalldatetime = NULL,
+	@CurrentStatusChangedToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@WithCommissions bit = 0,
+	@AllSalespeopleSelected bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0,
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@GroupByValue varchar(200) = ''
+AS
+EXEC usp_Crystal_DealByDeal_SeparateSheets_Teams @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @UserIDs = @UserIDs,
+	@CanView = @CanView, @CanApprove = @CanApprove, @CanViewMyCommissions = @CanViewMyCommissions,
+	@CanViewOthersCommissions = @CanViewOthersCommissions, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusChangedFromDate = @StatusChangedFromDate,
+	@StatusChangedToDate = @StatusChangedToDate, @CurrentStatusChangedFromDate = @CurrentStatusChangedFromDate,
+	@CurrentStatusChangedToDate = @CurrentStatusChangedToDate, @ClassificationString = @ClassificationString,
+	@SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters, @PropHouseTypes = @PropHouseTypes,
+	@WithCommissions = @WithCommissions, @AllSalespeopleSelected = @AllSalespeopleSelected, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected, @Cities = @Cities, @States = @States, @TeamString = '0',
+	@GroupByValue = @GroupByValue
+GO
+
+-- Property lists with their deals (dsGeneralReports.Crystal_Property_TransactionData and ..._TransactionDataLong):
+-- one row a property and deal of the report (a property without such a deal once), with the deal's figures, the
+-- selected quote, bid or offer, the property's financials and main contact. The short list reads fewer of the
+-- columns and is the same rows.
+CREATE PROCEDURE usp_Crystal_Property_TransactionDataLong_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+SET NOCOUNT ON
+CREATE TABLE #p (PropertyUC int)
+INSERT INTO #p EXEC usp_Crystal_ReportProperties @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@StatusCodeString = @StatusCodeString, @ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact,
+	@SelectedSalespeople = @SelectedSalespeople, @AllSalespeopleSelected = @AllSalespeopleSelected, @PropHouseTypes = @PropHouseTypes,
+	@Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits, @TeamString = @TeamString
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @CanView = 1, @CanApprove = @CanApprove,
+	@DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString,
+	@StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate,
+	@CurrentStatusToDate = @CurrentStatusToDate, @TeamString = '0'
+SELECT P.PropertyUC, CAST(DT.DealTypeDescription AS varchar(255)) AS DealTypeUC, DB.DealBrokerageAskingPrice, S.StatusCode,
+	S.StatusUC, Q.DealFinancingQuoteAmountRequested, Q.DealFinancingQuoteReceivedQuote, LO.DealLeasingOfferStartDate,
+	DL.DealLeasingAvailability, DL.DealLeasingUnitNumber, DL.DealLeasingPriceMonthly, DL.DealLeasingPriceAnnual, LO.DealLeasingOfferBroker,
+	BB.DealBrokerageBidPrice, P.PropertyFileAsName AS PropertyFileASName, P.PropertyDescription, P.PropertyStreetNumber,
+	P.PropertyStreetName, P.PropertyCity, P.PropertyState, P.PropertyZip, N.Neighborhood, P.PropertyBlock, P.PropertyLot,
+	P.PropertyLocation, P.PropertyNumberTotalUnits, P.PropertyNumberFloors, P.PropertyBuildingSize, P.PropertyLotSize,
+	PC.PropertyClassificationType, PC.PropertyClassificationUC, PF.PropertyFinancialsROI_PurchasePrice,
+	PF.PropertyFinancialsROI_ClosingCostDollars AS PropertyFinancialsROI_closingCostDollars, PF.PropertyFinancialsROI_LoanAmount,
+	PF.PropertyFinancialsROI_NOI, PF.PropertyFinancialsROI_MonthlyPI,
+	CAST((SELECT TOP 1 A.ABookFileAs FROM tblAddressBook A WHERE A.ABookUniqueCode = P.PropertyMainContactABookUC_FK) AS varchar(255)) AS MainContact,
+	CAST((SELECT TOP 1 A.PhoneBusiness1 FROM tblAddressBook A WHERE A.ABookUniqueCode = P.PropertyMainContactABookUC_FK) AS varchar(50)) AS MainContactPhone,
+	BB.DealBrokerageBidBuyerLastPrice, Q.DealFinancingQuoteBankName AS DFQBankName, Q.DealFinancingQuoteBroker AS DFQBrokerName,
+	LO.DealLeasingOfferOwner AS Landlord, LO.DealLeasingOfferOnBehalfOf AS Tenant, BB.DealBrokerageBidBidder AS Bidder,
+	BB.DealBrokerageBidBroker AS DBBBroker
+FROM #p X
+INNER JOIN tblProperty P ON P.PropertyUC = X.PropertyUC
+LEFT JOIN tblDeal D ON D.PropertyUC_FK = P.PropertyUC AND D.DealUC IN (SELECT DealUC FROM #d)
+LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblNeighborhood N ON N.NeighborhoodUC = P.PropertyNeighborhoodUC_FK
+LEFT JOIN tblPropertyFinancials PF ON PF.PropertyFinancialsPropertyUC_FK = P.PropertyUC
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+LEFT JOIN tblStatus S ON S.StatusUC = COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK)
+LEFT JOIN tblDealFinancingQuote Q ON Q.DealFinancingQuoteDealFinancingUC_FK = DF.DealFinancingUC AND Q.DealFinancingQuoteSelected = 1
+	AND ISNULL(Q.DealFinancingQuoteDeleted, 0) = 0
+LEFT JOIN tblDealBrokerageBid BB ON BB.DealBrokerageBidDealBrokerageUC_FK = DB.DealBrokerageUC AND BB.DealBrokerageBidSelect = 1
+	AND ISNULL(BB.DealBrokerageBidDeleted, 0) = 0
+LEFT JOIN tblDealLeasingOffer LO ON LO.DealLeasingOfferDealLeasingUC_FK = DL.DealLeasingUC AND LO.DealLeasingOfferSelected = 1
+	AND ISNULL(LO.DealLeasingOfferDeleted, 0) = 0
+WHERE D.DealUC IS NOT NULL OR NOT EXISTS (SELECT * FROM tblDeal D2 WHERE D2.PropertyUC_FK = P.PropertyUC AND D2.DealUC IN (SELECT DealUC FROM #d))
+ORDER BY P.PropertyFileAsName
+GO
+
+CREATE PROCEDURE usp_Crystal_Property_TransactionDataLong
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_Property_TransactionDataLong_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+CREATE PROCEDURE usp_Crystal_Property_TransactionData_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_Property_TransactionDataLong_Teams @TeamString = @TeamString, @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+CREATE PROCEDURE usp_Crystal_Property_TransactionData
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_Property_TransactionDataLong_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+-- The acquisition pipeline (dsGeneralReports.Crystal_AcquisitionPipeline): the brokerage deals of the report with
+-- their property, status and main contact; DealTeam and Divisions carry the report's choices to group by the deal's
+-- team flag and the property's division.
+CREATE PROCEDURE usp_Crystal_AcquisitionPipeline_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@DealTeam bit = 0,
+	@Divisions bit = 0,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+SET NOCOUNT ON
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate,
+	@CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT D.DealUC, D.DealName, P.PropertyFileAsName AS PropertyFileASName,
+	CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
+	PF.PropertyFinancialsCapRate, P.PropertyNumberTotalUnits, P.PropertySqFeet, DB.DealBrokerageAskingPrice, S.StatusCode, S.StatusUC,
+	S.StatusDescription, S.StatusOrder,
+	CAST((SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) AS datetime) AS StatusHistoryDateTimeEntered,
+	P.PropertyDescription,
+	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedContacts C INNER JOIN tblAddressBook A ON A.ABookUniqueCode = C.DealRelatedContactsABookUC_FK
+		WHERE C.DealRelatedContactsDealUC_FK = D.DealUC AND C.DealRelatedContactsIsMain = 1) AS varchar(255)) AS MainContact,
+	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedSalespeople SP INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+		WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0) AS varchar(255)) AS Salespersons,
+	CI.CompanyInitials, CI.CompanyName, PC.PropertyClassificationType, CAST(ISNULL(D.DealTeam, 0) AS bit) AS DealTeam, DV.DivisionType,
+	CAST(ISNULL(@Divisions, 0) AS bit) AS Divisions
+FROM #d X
+INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
+INNER JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblStatus S ON S.StatusUC = DB.DealBrokerageStatusUC_FK
+LEFT JOIN tblPropertyFinancials PF ON PF.PropertyFinancialsPropertyUC_FK = P.PropertyUC
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblDivision DV ON DV.DivisionUC = P.PropertyDivisionUC_FK
+LEFT JOIN (SELECT TOP 1 CompanyInitials, CompanyName FROM tblCompanyInfo) CI ON 1 = 1
+WHERE ISNULL(@DealTeam, 0) = 0 OR D.DealTeam = 1
+ORDER BY S.StatusOrder, D.DealName
+GO
+
+CREATE PROCEDURE usp_Crystal_AcquisitionPipeline
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@DealTeam bit = 0,
+	@Divisions bit = 0,
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+EXEC usp_Crystal_AcquisitionPipeline_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States, @DealTeam = @DealTeam, @Divisions = @Divisions,
+	@CanViewMyCommissions = @CanViewMyCommissions, @CanViewOthersCommissions = @CanViewOthersCommissions, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected
+GO
+
+-- The salesperson summary (dsGeneralReports.Crystal_SalespersonSummary, all text): each salesperson of the report's
+-- deals with the number of deals and, where the user may see them, the business amount and fees of their
+-- commissions.
+CREATE PROCEDURE usp_Crystal_SalespersonSummary_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+SET NOCOUNT ON
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate,
+	@CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT CAST(COUNT(DISTINCT X.DealUC) AS varchar(20)) AS NumberOfDeals, A.ABookFileAs, CAST(A.ABookUniqueCode AS varchar(20)) AS ABookUniqueCode,
+	CAST(SUM(CASE WHEN ISNULL(@CanViewOthersCommissions, 0) = 1 OR (ISNULL(@CanViewMyCommissions, 0) = 1
+		AND CHARINDEX(',' + CAST(A.ABookUniqueCode AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0)
+		THEN CM.CommissionBusinessAmount END) AS varchar(30)) AS BusinessAmount,
+	CAST(SUM(CASE WHEN ISNULL(@CanViewOthersCommissions, 0) = 1 OR (ISNULL(@CanViewMyCommissions, 0) = 1
+		AND CHARINDEX(',' + CAST(A.ABookUniqueCode AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0)
+		THEN CM.CommissionFeeDollar END) AS varchar(30)) AS Fees
+FROM #d X
+INNER JOIN tblDealRelatedSalespeople SP ON SP.DealRelatedSalespeopleDealUC_FK = X.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0
+INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+LEFT JOIN tblCommissions CM ON CM.CommissionDealUC_FK = X.DealUC AND ISNULL(CM.CommissionDeleted, 0) = 0
+GROUP BY A.ABookUniqueCode, A.ABookFileAs
+ORDER BY A.ABookFileAs
+GO
+
+CREATE PROCEDURE usp_Crystal_SalespersonSummary
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+EXEC usp_Crystal_SalespersonSummary_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States,
+	@CanViewMyCommissions = @CanViewMyCommissions, @CanViewOthersCommissions = @CanViewOthersCommissions, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected
+GO
+
+-- The status summary (dsGeneralReports.Crystal_StatusSummary, a table the DataSet leaves without columns): each deal
+-- type and current status of the report's deals with the number of deals and, where the user may see them, the
+-- business amount and fees of their commissions.
+CREATE PROCEDURE usp_Crystal_StatusSummary_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+SET NOCOUNT ON
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions, @CanView = @CanView,
+	@CanApprove = @CanApprove, @DealTypeString = @DealTypeString, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate,
+	@CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
+	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
+	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+SELECT D.DealType_FK, DT.DealTypeDescription, S.StatusUC, S.StatusCode, S.StatusDescription, S.StatusOrder,
+	CAST(COUNT(*) AS int) AS NumberOfDeals,
+	CAST(SUM(CASE WHEN ISNULL(@CanViewOthersCommissions, 0) = 1 OR (ISNULL(@CanViewMyCommissions, 0) = 1 AND EXISTS (SELECT *
+		FROM tblDealRelatedSalespeople SP WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC
+		AND CHARINDEX(',' + CAST(SP.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0))
+		THEN CM.CommissionBusinessAmount END) AS money) AS BusinessAmount,
+	CAST(SUM(CASE WHEN ISNULL(@CanViewOthersCommissions, 0) = 1 OR (ISNULL(@CanViewMyCommissions, 0) = 1 AND EXISTS (SELECT *
+		FROM tblDealRelatedSalespeople SP WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC
+		AND CHARINDEX(',' + CAST(SP.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + ISNULL(@ABookUCs, '') + ',') > 0))
+		THEN CM.CommissionFeeDollar END) AS money) AS Fees
+FROM #d X
+INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+LEFT JOIN tblStatus S ON S.StatusUC = COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK)
+LEFT JOIN tblCommissions CM ON CM.CommissionDealUC_FK = D.DealUC AND ISNULL(CM.CommissionDeleted, 0) = 0
+GROUP BY D.DealType_FK, DT.DealTypeDescription, S.StatusUC, S.StatusCode, S.StatusDescription, S.StatusOrder
+ORDER BY D.DealType_FK, S.StatusOrder
+GO
+
+CREATE PROCEDURE usp_Crystal_StatusSummary
+	@ABookUCs varchar(1000) = '',
+	@MyTransactions bit = 0,
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@DealTypeString varchar(4000) = '',
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@SalespeopleVsCommissionSplitters int = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@CanViewMyCommissions bit = 1,
+	@CanViewOthersCommissions bit = 1,
+	@Banks varchar(4000) = '',
+	@ExpectedClosingDateFrom smalldatetime = NULL,
+	@ExpectedClosingDateTo smalldatetime = NULL,
+	@ExpectedClosingDateSelected bit = 0
+AS
+EXEC usp_Crystal_StatusSummary_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @MyTransactions = @MyTransactions,
+	@UserIDs = @UserIDs, @CanView = @CanView, @CanApprove = @CanApprove, @DealTypeString = @DealTypeString,
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @SalespeopleVsCommissionSplitters = @SalespeopleVsCommissionSplitters,
+	@PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States,
+	@CanViewMyCommissions = @CanViewMyCommissions, @CanViewOthersCommissions = @CanViewOthersCommissions, @Banks = @Banks,
+	@ExpectedClosingDateFrom = @ExpectedClosingDateFrom, @ExpectedClosingDateTo = @ExpectedClosingDateTo,
+	@ExpectedClosingDateSelected = @ExpectedClosingDateSelected
+GO
+
+-- Residential property lists (dsGeneralReports.Crystal_PropertyData_ResidentialList and ...ListShort): the residential
+-- properties of the report with their features named, listing price, status of the brokerage deal and main contact.
+-- The short list reads fewer of the columns and is the same rows.
+CREATE PROCEDURE usp_Crystal_PropertyData_ResidentialList_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+SET NOCOUNT ON
+CREATE TABLE #p (PropertyUC int)
+INSERT INTO #p EXEC usp_Crystal_ReportProperties @ABookUCs = @ABookUCs, @CanView = @CanView, @StatusCodeString = @StatusCodeString,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States,
+	@IncludeRentRollUnits = @IncludeRentRollUnits, @TeamString = @TeamString
+CREATE TABLE #d (DealUC int)
+INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @CanView = 1, @CanApprove = @CanApprove, @DealTypeString = '2',
+	@StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate,
+	@StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@TeamString = '0'
+SELECT V.PropertyFileAsName, V.PropertyTypeUC_FK, V.PropertyDescription, V.PropertyAddress, V.PropertyCityStateZip, V.PropertyCounty,
+	V.PropertyLocation, V.PropertyBlock, V.PropertyLot, V.PropertySqFeet, V.PropertyNumberFloors, V.PropertyNumberBeds, V.PropertyNumberBaths,
+	V.PropertyWhoModifiedUserLogin_FK, V.PropertyNumberRooms, V.PropertyRoomLayout, V.PropertyLotSize, V.PropertyBuildingSize,
+	V.PropertyNumberBuildings, V.PropertyNumberTotalUnits, V.PropertyNumberCommercialUnits, V.PropertyNumberResidentialUnits,
+	V.PropertyNumberRetailUnits, V.PropertyUnitNumber, V.PropertyUnitLine, V.PropertyClassificationUC_FK, V.PropertyOwningEntityName,
+	V.PropertyMainContactABookUC_FK, V.PropertyMyOwn, V.PropertyEnviroIssues, V.PropertyPrivate, V.PropertyComments, V.PropertyDeleted,
+	V.PropertyDateTimeEntered, V.PropertyWhoEnteredUserLogin_FK, V.PropertyDateTimeModified, HT.PropHouseType AS PropertyHouseType,
+	FA.PropFacadeType AS PropertyFacade, HE.PropHeatDescription AS PropertyHeat, WA.PropWaterDescription AS PropertyWater,
+	WS.PropWasteDescription AS PropertyWaste, WH.PropWaterHeatDescription AS PropertyWaterHeat, P.PropertyPool, P.PropertyGarage,
+	V.PropertyClassificationType, V.PropertyClassificationIsUnit, V.PropertyClassificationIsSingleFamily,
+	V.PropertyClassificationIsResidential, V.BuildingCodeDescription, V.PropertyUC, V.Neighborhood, V.BoroughDescription,
+	DB.DealBrokerageAskingPrice, S.StatusCode,
+	CAST(MC.ABookFileAs AS varchar(255)) AS MainContact, CAST(MC.PhoneBusiness1 AS varchar(50)) AS MainContactPhone
+FROM #p X
+INNER JOIN vw_Crystal_PropertyData V ON V.PropertyUC = X.PropertyUC
+INNER JOIN tblProperty P ON P.PropertyUC = X.PropertyUC
+LEFT JOIN tblPropHouseType HT ON HT.PropHouseTypeUC = P.PropertyHouseType
+LEFT JOIN tblPropFacade FA ON FA.PropFacadeUC = P.PropertyFacade
+LEFT JOIN tblPropHeat HE ON HE.PropHeatUC = P.PropertyHeat
+LEFT JOIN tblPropWater WA ON WA.PropWaterUC = P.PropertyWater
+LEFT JOIN tblPropWaste WS ON WS.PropWasteUC = P.PropertyWaste
+LEFT JOIN tblPropWaterHeat WH ON WH.PropWaterHeatUC = P.PropertyWaterHeat
+LEFT JOIN tblAddressBook MC ON MC.ABookUniqueCode = P.PropertyMainContactABookUC_FK
+LEFT JOIN tblDeal D ON D.PropertyUC_FK = P.PropertyUC AND D.DealUC IN (SELECT DealUC FROM #d)
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC
+LEFT JOIN tblStatus S ON S.StatusUC = DB.DealBrokerageStatusUC_FK
+WHERE V.PropertyClassificationIsResidential = 1
+	AND (D.DealUC IS NOT NULL OR NOT EXISTS (SELECT * FROM tblDeal D2 WHERE D2.PropertyUC_FK = P.PropertyUC AND D2.DealUC IN (SELECT DealUC FROM #d)))
+ORDER BY V.PropertyFileAsName
+GO
+
+CREATE PROCEDURE usp_Crystal_PropertyData_ResidentialList
+	@ABookUCs varchar(1000) = '',
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_PropertyData_ResidentialList_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @UserIDs = @UserIDs, @CanView = @CanView,
+	@CanApprove = @CanApprove, @StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString,
+	@StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate,
+	@CurrentStatusToDate = @CurrentStatusToDate, @ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact,
+	@SelectedSalespeople = @SelectedSalespeople, @AllSalespeopleSelected = @AllSalespeopleSelected, @PropHouseTypes = @PropHouseTypes,
+	@Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+CREATE PROCEDURE usp_Crystal_PropertyData_ResidentialListShort_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookUCs varchar(1000) = '',
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_PropertyData_ResidentialList_Teams @TeamString = @TeamString, @ABookUCs = @ABookUCs, @UserIDs = @UserIDs,
+	@CanView = @CanView, @CanApprove = @CanApprove, @StatusCodeString = @StatusCodeString,
+	@StatusCodeChangedToString = @StatusCodeChangedToString, @StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate,
+	@CurrentStatusFromDate = @CurrentStatusFromDate, @CurrentStatusToDate = @CurrentStatusToDate,
+	@ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact, @SelectedSalespeople = @SelectedSalespeople,
+	@AllSalespeopleSelected = @AllSalespeopleSelected, @PropHouseTypes = @PropHouseTypes, @Cities = @Cities, @States = @States,
+	@IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+CREATE PROCEDURE usp_Crystal_PropertyData_ResidentialListShort
+	@ABookUCs varchar(1000) = '',
+	@UserIDs varchar(4000) = '',
+	@CanView bit = 1,
+	@CanApprove bit = 1,
+	@StatusCodeString varchar(200) = '',
+	@StatusCodeChangedToString varchar(200) = '',
+	@StatusFromDate smalldatetime = NULL,
+	@StatusToDate smalldatetime = NULL,
+	@CurrentStatusFromDate smalldatetime = NULL,
+	@CurrentStatusToDate smalldatetime = NULL,
+	@ClassificationString varchar(4000) = '',
+	@SelectedMainContact varchar(4000) = '',
+	@SelectedSalespeople varchar(4000) = '',
+	@AllSalespeopleSelected bit = 1,
+	@PropHouseTypes varchar(4000) = '',
+	@Cities varchar(4000) = '',
+	@States varchar(2000) = '',
+	@IncludeRentRollUnits bit = 1
+AS
+EXEC usp_Crystal_PropertyData_ResidentialList_Teams @TeamString = '0', @ABookUCs = @ABookUCs, @UserIDs = @UserIDs, @CanView = @CanView,
+	@CanApprove = @CanApprove, @StatusCodeString = @StatusCodeString, @StatusCodeChangedToString = @StatusCodeChangedToString,
+	@StatusFromDate = @StatusFromDate, @StatusToDate = @StatusToDate, @CurrentStatusFromDate = @CurrentStatusFromDate,
+	@CurrentStatusToDate = @CurrentStatusToDate, @ClassificationString = @ClassificationString, @SelectedMainContact = @SelectedMainContact,
+	@SelectedSalespeople = @SelectedSalespeople, @AllSalespeopleSelected = @AllSalespeopleSelected, @PropHouseTypes = @PropHouseTypes,
+	@Cities = @Cities, @States = @States, @IncludeRentRollUnits = @IncludeRentRollUnits
+GO
+
+-- The property snapshot (renamed Crystal_PropertyData_Residential by its caller): the property's row of
+-- vw_Crystal_PropertyData; LogoUC is set by the caller.
+CREATE PROCEDURE usp_Crystal_PropertyData_Residential
+	@propID int
+AS
+SELECT V.*, CAST(NULL AS int) AS LogoUC FROM vw_Crystal_PropertyData V WHERE V.PropertyUC = @propID
+GO
+
+-- The photos chosen for the snapshot, in the order chosen: the documents of the property with those codes; the
+-- caller reads the path (first column) and where it lies.
+CREATE PROCEDURE usp_Crystal_PropertyData_Photos
+	@photo1 int = 0,
+	@photo2 int = 0,
+	@photo3 int = 0,
+	@photo4 int = 0,
+	@propertyUC int
+AS
+SELECT DocumentPath, DocumentIsLinkToComputer, DocumentLocationChosenByUser, DocumentUC, DocumentDescription, DocumentRecordUC_FK AS PropertyUC
+FROM tblDocuments
+WHERE DocumentRecordUC_FK = @propertyUC AND ISNULL(DocumentDeleted, 0) = 0 AND DocumentUC IN (@photo1, @photo2, @photo3, @photo4)
+ORDER BY CASE DocumentUC WHEN @photo1 THEN 1 WHEN @photo2 THEN 2 WHEN @photo3 THEN 3 ELSE 4 END
+GO
+
+-- The rent roll of a property (renamed Crystal_RentRoll by its caller; dsGeneralReports.Crystal_RentRoll, its
+-- figures as text). @userIDs and @UserIsSalesperson are taken and do not filter.
+CREATE PROCEDURE usp_Crystal_RentRoll
+	@propertyID int,
+	@userIDs char(4) = NULL,
+	@UserIsSalesperson bit = 0
+AS
+SELECT R.RentRollPercentOfSqFt, P.PropertyNumberResidentialUnits AS NumApt, P.PropertyNumberCommercialUnits AS NumCom,
+	P.PropertyFileAsName AS PropertyFileASName, P.PropertyFileAsName AS ParentProperty, CAST(NULL AS varchar(100)) AS ChildProperty,
+	RTRIM(R.RentRollTenantName) AS RentRollTenantName, RTRIM(R.RentRollUnitNumber) AS RentRollUnitNumber,
+	CONVERT(varchar(10), R.RentRollStartDate, 101) AS RentRollStartDate, CONVERT(varchar(10), R.RentRollEndDate, 101) AS RentRollEndDate,
+	CAST(R.RentRollMonthlyRent AS varchar(30)) AS RentRollMonthlyRent, CAST(R.RentRollAnnualRent AS varchar(30)) AS RentRollAnnualRent,
+	CAST(R.RentRollAnnualRentPSF AS varchar(30)) AS RentRollAnnualRentPSF, CAST(R.RentRollSqFeet AS varchar(20)) AS RentRollSqFeet,
+	CAST(R.RentRollBedrooms AS varchar(20)) AS RentRollBedrooms, CAST(R.RentRollBathrooms AS varchar(20)) AS RentRollBathrooms,
+	CAST(R.RentRollRooms AS varchar(20)) AS RentRollRooms, PC.PropertyClassificationType AS ParentPropertyClassification,
+	CAST(NULL AS varchar(255)) AS ChildPropertyClassification, CT.PropClassTypeName,
+	CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
+	CAST(ISNULL(P.PropertyCity, '') + ', ' + ISNULL(P.PropertyState, '') + ' ' + ISNULL(P.PropertyZip, '') AS varchar(255)) AS PropertyCityStateZip,
+	CAST(P.PropertyClassificationUC_FK AS varchar(20)) AS PropertyClassificationUC_FK
+FROM tblRentRoll R
+INNER JOIN tblProperty P ON P.PropertyUC = R.RentRollPropertyUC_FK
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblPropertyClassType CT ON CT.PropClassTypeUC = PC.PropertyClassTypeUC_FK
+WHERE R.RentRollPropertyUC_FK = @propertyID
+ORDER BY R.RentRollUnitNumber
+GO
+
+-- The transaction snapshot of one deal (renamed Crystal_TransactionData by its caller; dsTransactions): the deal, its
+-- brokerage, financing or leasing row with the selected bid, quote or offer, its property and contacts.
+-- @userIDs and @UserIsSalesperson are taken and do not filter.
+CREATE PROCEDURE usp_Crystal_TransactionData
+	@dealID int,
+	@userIDs char(4) = NULL,
+	@UserIsSalesperson bit = 0
+AS
+SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber, D.DealType_FK, D.Deleted, D.DealName, D.IsPrivate,
+	CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC, D.DealUC AS DealUC_FK,
+	CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC,
+	CAST(COALESCE(Q.DealFinancingQuoteUC, BB.DealBrokerageBidUC, LO.DealLeasingOfferUC) AS int) AS QuoteBidOfferUC,
+	DB.DealBrokerageExclusiveBroker, DB.DealBrokerageAskingPrice, S.StatusCode, S.StatusUC, S.StatusDescription, DF.DealFinancingLoanAmount,
+	Q.DealFinancingQuoteAmountRequested, Q.DealFinancingQuoteReceivedQuote, DL.DealLeasingAvailability, DL.DealLeasingUnitNumber,
+	DL.DealLeasingPriceMonthly, DL.DealLeasingPriceAnnual, DL.DealLeasingPricePSF, DL.DealLeasingSQFeet, DL.DealLeasingDirectOrBrokerage,
+	LO.DealLeasingOfferStartDate, LO.DealLeasingOfferEndDate, LO.DealLeasingOfferSqFeet, LO.DealLeasingOfferPriceMonthly,
+	LO.DealLeasingOfferAnnual, LO.DealLeasingOfferAnnualPSF, LO.DealLeasingOfferDate, LO.DealLeasingOfferAnnualEscalation,
+	LO.DealLeasingOfferAnnualEscalationPct, LO.DealLeasingOfferComments, LO.DealLeasingOfferDepositRequired,
+	LO.DealLeasingOfferLandlordLastPrice, LO.DealLeasingOfferLandlordLastPriceDate, LO.DealLeasingOfferTenantLastPrice,
+	LO.DealLeasingOfferTenantLastPriceDate, LO.DealLeasingOfferOwner, LO.DealLeasingOfferBroker, BB.DealBrokerageBidPrice,
+	BB.DealBrokerageBidStatusUC_FK, BB.DealBrokerageBidDate, BB.DealBrokerageBidFees, BB.DealBrokerageBidComments,
+	BB.DealBrokerageBidDepositRequired, BB.DealBrokerageBidDueDiligencePeriod, BB.DealBrokerageBidSellerLastPrice,
+	BB.DealBrokerageBidSellerLastPriceDate, BB.DealBrokerageBidBuyerLastPrice, BB.DealBrokerageBidBuyerLastPriceDate,
+	BB.DealBrokerageBidDeleted, BB.DealBrokerageBidInitialDeposit, BB.DealBrokerageBidSecondDeposit, BB.DealBrokerageBidClosingDate,
+	BB.DealBrokerageBidMortgageContingency, BB.DealBrokerageBidClosingDays, ASI.AdditionalSaleInfoDateOnMarket,
+	Q.DealFinancingQuoteDealFinancingUC_FK, Q.DealFinancingQuoteDateRequested, Q.DealFinancingQuoteDateReceived, Q.DealFinancingQuoteTerm,
+	Q.DealFinancingQuoteAmort, Q.DealFinancingQuotePPP, Q.DealFinancingQuoteFees, Q.DealFinancingQuoteComments,
+	Q.DealFinancingQuoteDateTimeEntered, Q.DealFinancingQuoteWhoEnteredUserLogin_FK, Q.DealFinancingQuoteFeePct,
+	Q.DealFinancingQuoteInterestRate, Q.DealFinancingQuotePrepaymentAllowedPercent AS DealFinancingQuotePrePaymentAllowedPercent,
+	Q.DealFinancingQuoteIndexed, Q.DealFinancingQuoteIndexRate, Q.DealFinancingQuoteSpreadRate, Q.DealFinancingQuoteIndexRateDate,
+	Q.DealFinancingQuoteDeleted, Q.DealFinancingQuoteFloorRate, Q.DealFinancingQuoteCapRate, Q.DealFinancingQuoteLoanToValue,
+	Q.DealFinancingQuotePrePaymentAllowedDollar,
+	CAST(CASE WHEN COALESCE(Q.DealFinancingQuoteUC, BB.DealBrokerageBidUC, LO.DealLeasingOfferUC) IS NULL THEN 0 ELSE 1 END AS bit) AS Selected,
+	LT.LoanTypeDescription, Q.DealFinancingQuoteTerm AS Term, DT.DealTypeUC AS DealTypeUC1, DT.DealTypeDescription,
+	P.PropertyFileAsName AS PropertyFileASName, P.PropertyDescription,
+	CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
+	CAST(ISNULL(P.PropertyCity, '') + ', ' + ISNULL(P.PropertyState, '') + ' ' + ISNULL(P.PropertyZip, '') AS varchar(255)) AS PropertyCityStateZip,
+	N.Neighborhood, P.PropertyBlock, P.PropertyLot, P.PropertyLocation, P.PropertyNumberTotalUnits, P.PropertyNumberFloors,
+	P.PropertyBuildingSize, P.PropertyLotSize, PC.PropertyClassificationType, PC.PropertyClassTypeUC_FK, PC.PropertyClassificationIsResidential,
+	PF.PropertyFinancialsROI_PurchasePrice, PF.PropertyFinancialsROI_ClosingCostDollars AS PropertyFinancialsROI_closingCostDollars,
+	PF.PropertyFinancialsROI_LoanAmount, PF.PropertyFinancialsROI_NOI, PF.PropertyFinancialsROI_MonthlyPI, B.BoroughDescription,
+	P.PropertyCounty, QS.StatusDescription AS quoteStatus, BS.StatusDescription AS bidStatus, MCA.ABookFileAs AS MainContact,
+	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedSalespeople SP INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+		WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0) AS varchar(255)) AS Salespersons,
+	MC.DealRelatedContactsDescription AS MainContactDescription, S.StatusOrder,
+	CAST(BK.PhoneBusiness1 AS varchar(50)) AS BankerPhone, Q.DealFinancingQuoteBankerName AS BankerName, Q.DealFinancingQuoteBankName AS BankName,
+	BB.DealBrokerageBidBidder AS Bidder, BB.DealBrokerageBidBroker AS Broker, LO.DealLeasingOfferOnBehalfOf AS Tenant
+FROM tblDeal D
+INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
+LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
+LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
+LEFT JOIN tblNeighborhood N ON N.NeighborhoodUC = P.PropertyNeighborhoodUC_FK
+LEFT JOIN tblBorough B ON B.BoroughCode = P.PropertyBoroughCode_FK
+LEFT JOIN tblPropertyFinancials PF ON PF.PropertyFinancialsPropertyUC_FK = P.PropertyUC
+LEFT JOIN tblDealFinancing DF ON DF.DealFinancingDealUC_FK = D.DealUC AND D.DealType_FK = 1
+LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
+LEFT JOIN tblDealLeasing DL ON DL.DealLeasingDealUC_FK = D.DealUC AND D.DealType_FK = 3
+LEFT JOIN tblStatus S ON S.StatusUC = COALESCE(DF.DealFinancingStatusUC_FK, DB.DealBrokerageStatusUC_FK, DL.DealLeasingStatusUC_FK)
+LEFT JOIN tblLoanTypes LT ON LT.LoanTypeUC = DF.DealFinancingLoanTypeUC_FK
+LEFT JOIN tblDealFinancingQuote Q ON Q.DealFinancingQuoteDealFinancingUC_FK = DF.DealFinancingUC AND Q.DealFinancingQuoteSelected = 1
+	AND ISNULL(Q.DealFinancingQuoteDeleted, 0) = 0
+LEFT JOIN tblDealBrokerageBid BB ON BB.DealBrokerageBidDealBrokerageUC_FK = DB.DealBrokerageUC AND BB.DealBrokerageBidSelect = 1
+	AND ISNULL(BB.DealBrokerageBidDeleted, 0) = 0
+LEFT JOIN tblDealLeasingOffer LO ON LO.DealLeasingOfferDealLeasingUC_FK = DL.DealLeasingUC AND LO.DealLeasingOfferSelected = 1
+	AND ISNULL(LO.DealLeasingOfferDeleted, 0) = 0
+LEFT JOIN tblStatus QS ON QS.StatusUC = Q.DealFinancingQuoteStatusUC_FK
+LEFT JOIN tblStatus BS ON BS.StatusUC = BB.DealBrokerageBidStatusUC_FK
+LEFT JOIN tblAddressBook BK ON BK.ABookUniqueCode = Q.DealFinancingQuoteBankerUC_FK
+LEFT JOIN tblAdditionalSaleInfo ASI ON ASI.AdditionalSaleInfoDealUC_FK = D.DealUC
+LEFT JOIN tblDealRelatedContacts MC ON MC.DealRelatedContactsDealUC_FK = D.DealUC AND MC.DealRelatedContactsIsMain = 1
+LEFT JOIN tblAddressBook MCA ON MCA.ABookUniqueCode = MC.DealRelatedContactsABookUC_FK
+WHERE D.DealUC = @dealID
+GO
+
+-- Contact lists (dsGeneralReports.Crystal_GetContactsLong; the short list reads fewer of the columns and is the same
+-- rows): the contacts of the chosen entry types and statuses, one row a location. @ContactGroupToPrint 1: all
+-- contacts (the private ones of others only with @CanPrintOthersContacts), 2: those the users @UserID own, 3: those
+-- the users @SelectedUsers own.
+CREATE PROCEDURE usp_Crystal_GetContactsLong_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookEntryTypeUC varchar(200) = '',
+	@ABookStatusUC_FK varchar(200) = '',
+	@SelectedUsers varchar(4000) = '',
+	@ContactGroupToPrint int = 1,
+	@CanPrintOthersContacts bit = 1,
+	@UserID varchar(4000) = ''
+AS
+SET NOCOUNT ON
+SET @TeamString = ISNULL(@TeamString, '0')
+IF ISNULL(@ABookEntryTypeUC, '') = 'ALLSELECTED' SET @ABookEntryTypeUC = ''
+IF ISNULL(@ABookStatusUC_FK, '') = 'ALLSELECTED' SET @ABookStatusUC_FK = ''
+SET @UserID = ISNULL(@UserID, '')
+SET @SelectedUsers = ISNULL(@SelectedUsers, '')
+SELECT AB.ABookUniqueCode, AB.ABookSalutation, AB.ABookFirstName, AB.ABookMiddleName, AB.ABookLastName, AB.ABookSuffix, AB.ABookFileAs,
+	AB.ABookCompanyName, AB.URL, AB.ABookCorpTitle, AB.Email1, AB.Email2, AB.Email3, AB.URL AS URL1, AB.PhoneBusiness1, AB.PhoneBusinessFax,
+	AB.PhoneHome, AB.PhoneHome2, AB.PhoneHomeFax, AB.PhoneMobile, AB.PhoneOther, AB.PhonePrimary, AB.Email1 AS Email,
+	CAST(COALESCE(AB.PhonePrimary, AB.PhoneBusiness1, AB.PhoneHome, AB.PhoneMobile) AS varchar(50)) AS FullPhoneNumber,
+	CAST(ET.ABookEntryTypeDescription AS varchar(255)) AS ContactTypes, AB.ABookDeleted, AB.ABookStatusUC_FK, AB.ABookNotes,
+	CAST(L.ABookLocationUC AS bigint) AS ABookLocationUC, L.ABookUniqueCode_FK, L.ABookLocationTypeUC_FK,
+	CAST(LTRIM(ISNULL(L.ABookLocationAddress1, '') + ' ' + ISNULL(L.ABookLocationAddress2, '')) AS varchar(600)) AS FullAddress,
+	L.ABookLocationCity, L.ABookLocationState, L.ABookLocationZipCode, L.ABookLocationDefault, S.StatusCode, S.StatusDescription,
+	S.StatusType, AB.ABookCompanyEntityTollFreeNumber, MC.ABookFileAs AS MainContact, CAST(MC.PhoneBusiness1 AS varchar(50)) AS MainContactPhone,
+	AB.ABookEntityTypeUC_FK
+FROM tblAddressBook AB
+LEFT JOIN tblABookLocation L ON L.ABookUniqueCode_FK = AB.ABookUniqueCode
+LEFT JOIN tblABookEntryType ET ON ET.ABookEntryTypeUC = AB.ABookEntryTypeUC_FK
+LEFT JOIN tblStatus S ON S.StatusUC = AB.ABookStatusUC_FK
+LEFT JOIN tblAddressBook MC ON MC.ABookUniqueCode = AB.ABookMainContactUC_FK
+WHERE ISNULL(AB.ABookDeleted, 0) = 0
+	AND (ISNULL(@ABookEntryTypeUC, '') = '' OR CHARINDEX(',' + ISNULL(AB.ABookEntryTypeUC_FK, '') + ',', ',' + @ABookEntryTypeUC + ',') > 0)
+	AND (ISNULL(@ABookStatusUC_FK, '') = '' OR CHARINDEX(',' + CAST(AB.ABookStatusUC_FK AS varchar(20)) + ',', ',' + @ABookStatusUC_FK + ',') > 0)
+	AND ((ISNULL(@ContactGroupToPrint, 1) NOT IN (2, 3) AND (ISNULL(AB.ABookIsPrivate, 0) = 0 OR ISNULL(@CanPrintOthersContacts, 0) = 1
+			OR EXISTS (SELECT * FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND ISNULL(RU.Deleted, 0) = 0
+				AND CHARINDEX(',' + RU.UserID_FK + ',', ',' + @UserID + ',') > 0)))
+		OR (@ContactGroupToPrint = 2 AND EXISTS (SELECT * FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode
+			AND ISNULL(RU.Deleted, 0) = 0 AND CHARINDEX(',' + RU.UserID_FK + ',', ',' + @UserID + ',') > 0))
+		OR (@ContactGroupToPrint = 3 AND EXISTS (SELECT * FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode
+			AND ISNULL(RU.Deleted, 0) = 0 AND CHARINDEX(',' + RU.UserID_FK + ',', ',' + @SelectedUsers + ',') > 0)
+			AND (ISNULL(AB.ABookIsPrivate, 0) = 0 OR ISNULL(@CanPrintOthersContacts, 0) = 1)))
+	AND (CHARINDEX(',0,', ',' + @TeamString + ',') > 0
+		OR EXISTS (SELECT * FROM tblABookRelatedTeam RT WHERE RT.ABookUniqueCode_FK = AB.ABookUniqueCode
+			AND CHARINDEX(',' + CAST(RT.TeamUC_FK AS varchar(20)) + ',', ',' + @TeamString + ',') > 0))
+ORDER BY AB.ABookFileAs
+GO
+
+CREATE PROCEDURE usp_Crystal_GetContactsLong
+	@ABookEntryTypeUC varchar(200) = '',
+	@ABookStatusUC_FK varchar(200) = '',
+	@SelectedUsers varchar(4000) = '',
+	@ContactGroupToPrint int = 1,
+	@CanPrintOthersContacts bit = 1,
+	@UserID varchar(4000) = ''
+AS
+EXEC usp_Crystal_GetContactsLong_Teams @TeamString = '0', @ABookEntryTypeUC = @ABookEntryTypeUC, @ABookStatusUC_FK = @ABookStatusUC_FK,
+	@SelectedUsers = @SelectedUsers, @ContactGroupToPrint = @ContactGroupToPrint, @CanPrintOthersContacts = @CanPrintOthersContacts,
+	@UserID = @UserID
+GO
+
+CREATE PROCEDURE usp_Crystal_GetContactShort_Teams
+	@TeamString varchar(4000) = '0',
+	@ABookEntryTypeUC varchar(200) = '',
+	@ABookStatusUC_FK varchar(200) = '',
+	@SelectedUsers varchar(4000) = '',
+	@ContactGroupToPrint int = 1,
+	@CanPrintOthersContacts bit = 1,
+	@UserID varchar(4000) = ''
+AS
+EXEC usp_Crystal_GetContactsLong_Teams @TeamString = @TeamString, @ABookEntryTypeUC = @ABookEntryTypeUC, @ABookStatusUC_FK = @ABookStatusUC_FK,
+	@SelectedUsers = @SelectedUsers, @ContactGroupToPrint = @ContactGroupToPrint, @CanPrintOthersContacts = @CanPrintOthersContacts,
+	@UserID = @UserID
+GO
+
+CREATE PROCEDURE usp_Crystal_GetContactShort
+	@ABookEntryTypeUC varchar(200) = '',
+	@ABookStatusUC_FK varchar(200) = '',
+	@SelectedUsers varchar(4000) = '',
+	@ContactGroupToPrint int = 1,
+	@CanPrintOthersContacts bit = 1,
+	@UserID varchar(4000) = ''
+AS
+EXEC usp_Crystal_GetContactsLong_Teams @TeamString = '0', @ABookEntryTypeUC = @ABookEntryTypeUC, @ABookStatusUC_FK = @ABookStatusUC_FK,
+	@SelectedUsers = @SelectedUsers, @ContactGroupToPrint = @ContactGroupToPrint, @CanPrintOthersContacts = @CanPrintOthersContacts,
+	@UserID = @UserID
+GO
+
+-- One contact's sheet (dsGeneralReports.Crystal_GetContactInfo): the contact with its default location, or any
+-- location where none is the default.
+CREATE PROCEDURE usp_Crystal_GetContactInfo
+	@ABookUniqueCode int
+AS
+SELECT TOP 1 AB.ABookUniqueCode, CAST(L.ABookLocationUC AS bigint) AS ABookLocationUC, AB.ABookSalutation, AB.ABookFirstName,
+	AB.ABookLastName, AB.ABookSuffix, AB.ABookFileAs, AB.ABookCompanyName, LT.ABookLocationTypeDescription, L.ABookLocationAddress1,
+	L.ABookLocationAddress2, L.ABookLocationCity, L.ABookLocationState, L.ABookLocationZipCode, AB.ABookCorpTitle, AB.Email1, AB.Email2,
+	AB.Email3, AB.URL, AB.PhoneAssistant, AB.PhoneBusiness1, AB.PhoneBusiness2, AB.PhoneBusinessFax, AB.PhoneCallback, AB.PhoneCar,
+	AB.PhoneCompany, AB.PhoneHome, AB.PhoneHome2, AB.PhoneHomeFax, AB.PhoneISDN, AB.PhoneMobile, AB.PhoneOther, AB.PhoneOtherFax,
+	AB.PhonePager, AB.PhonePrimary, AB.PhoneRadio, AB.PhoneTelex, AB.PhoneTTYTDD, AB.ABookNotes,
+	CAST(LTRIM(ISNULL(L.ABookLocationAddress1, '') + ' ' + ISNULL(L.ABookLocationAddress2, '')) AS varchar(600)) AS FullAddress,
+	CAST(ISNULL(L.ABookLocationCity, '') + ', ' + ISNULL(L.ABookLocationState, '') + ' ' + ISNULL(L.ABookLocationZipCode, '') AS varchar(200)) AS CityStateZip,
+	AB.Email1 AS Email, CAST(ET.ABookEntryTypeDescription AS varchar(255)) AS ContactTypes
+FROM tblAddressBook AB
+LEFT JOIN tblABookLocation L ON L.ABookUniqueCode_FK = AB.ABookUniqueCode
+LEFT JOIN tblABookLocationType LT ON LT.ABookLocationTypeUC = L.ABookLocationTypeUC_FK
+LEFT JOIN tblABookEntryType ET ON ET.ABookEntryTypeUC = AB.ABookEntryTypeUC_FK
+WHERE AB.ABookUniqueCode = @ABookUniqueCode
+ORDER BY CASE WHEN L.ABookLocationDefault = 1 THEN 0 ELSE 1 END
+GO
