@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule
 	/// Allows to easily determine the location of a certain day in the 
 	/// schedule-display.
 	/// </summary>
-	internal class CalendarMonth
+	internal partial class CalendarMonth
 	{ 
 		
 		/// <summary>

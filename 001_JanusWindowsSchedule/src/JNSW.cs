@@ -3,7 +3,7 @@ using System.Drawing;
 
 namespace Janus.Windows.Schedule 
 {
-	internal class CalendarDay
+	internal partial class CalendarDay
 	{ 
 		/// <summary>
 		/// Plain layout and state holder for one week entry or one day cell of the month display.
