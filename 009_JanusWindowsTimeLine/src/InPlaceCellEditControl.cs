@@ -111,12 +111,12 @@ namespace Janus.Windows.TimeLine
         {
             if (keyData == Keys.Enter)
             {
-                this.timeLine.EndEditingItems();
+                this.timeLine.ValidateEdit();
                 return true;
             }
             if (keyData == Keys.Escape)
             {
-                this.timeLine.CancelEditingItems();
+                this.timeLine.StopEdit();
                 return true;
             }
             return base.ProcessDialogKey(keyData);

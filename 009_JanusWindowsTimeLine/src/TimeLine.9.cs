@@ -1229,7 +1229,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (itemEditor != null)
 			{
-				string newText = itemEditor.EditTextBox.Text;
+				string newText = itemEditor.textBox.Text;
 				ValidatingItemTextEventArgs e = new ValidatingItemTextEventArgs(editingItem, newText);
 				OnValidatingItemText(e);
 				// On success, clearing InPlaceEditItem commits the text. On cancel the editor
@@ -1240,7 +1240,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					NativeMethods.FocusContainer(itemEditor.EditTextBox);
+					NativeMethods.FocusContainer(itemEditor.textBox);
 				}
 				return !e.Cancel;
 			}
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.TimeLine
 					if (itemEditor != null && editingItem != null)
 					{
 						// The old item's text is committed before switching to the new item.
-						editingItem.Text = itemEditor.EditTextBox.Text;
+						editingItem.Text = itemEditor.textBox.Text;
 						UpdateItemText(editingItem);
 						itemEditor.Dispose();
 						itemEditor = null;

@@ -52,7 +52,7 @@ namespace Janus.Windows.TimeLine
 				// Second pass fills each field from its saved values and only then reports it to
 				// the control as added.
 				pv.DeserializeObject(this[n]);
-				this.TimeLine.OXEditField(this[n], EditType.Add);
+				this.TimeLine.UpdateFieldColumn(this[n], EditType.Add);
 				n++;
 				pv = info["Field" + n];
 			}
@@ -105,7 +105,7 @@ namespace Janus.Windows.TimeLine
             field.index = this.Count;
             List.Add(field);
 			if (field.ItemsImage)
-				timeLine.SetImageListByFieldType(field);
+				timeLine.SetItemsImageField(field);
 		}
 
         public void AddRange(TimeLineField[] fields)
@@ -147,7 +147,7 @@ namespace Janus.Windows.TimeLine
             // The image list is reset whenever the field shows item images, even if it was not in
             // the list.
             if (field.ItemsImage)
-                this.timeLine.SetImageListByFieldType(null);
+                this.timeLine.SetItemsImageField(null);
 
         }
      
@@ -203,7 +203,7 @@ namespace Janus.Windows.TimeLine
                 OXChangeCollection(null, EditType.Clear);
             }
             // Runs even when the Clear notice is held back, so the image list is always reset.
-            timeLine.SetImageListByFieldType(null);
+            timeLine.SetItemsImageField(null);
         }
 
         protected override void OnInsertComplete(int index, object value)
@@ -243,7 +243,7 @@ namespace Janus.Windows.TimeLine
         internal void OXChangeCollection(TimeLineField field, EditType edit)
         {
             if (timeLine != null)
-                timeLine.OXEditField(field, edit);
+                timeLine.UpdateFieldColumn(field, edit);
         }
     }
 }

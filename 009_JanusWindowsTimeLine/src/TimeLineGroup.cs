@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine
 		internal void OnFieldChanged()
 		{
 			if (this.TimeLine != null)
-				this.TimeLine.ApplyRecordFilter();
+				this.TimeLine.ProcessFilter();
 		}
 
 		/// <summary>

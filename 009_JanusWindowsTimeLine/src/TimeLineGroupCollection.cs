@@ -271,7 +271,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// The TimeLine passed to the constructor must not be null, because every change goes
 			// through it.
-			this.timeLine.ApplyRecordFilter();
+			this.timeLine.ProcessFilter();
 		}
 	
 	}
