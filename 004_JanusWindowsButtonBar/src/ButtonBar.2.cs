@@ -274,7 +274,7 @@ namespace Janus.Windows.ButtonBar
 				if ((onH) &&(this.group.Enabled))
 				{
 					this.timer.Start();
-					this.selectedItem = null;
+					this.firstVisibleItem = null;
 					this.SelectItem(null);
 					// The group is fully initialized only on the first open, with a non-empty
 					// group area and no scroll under way. In every other case it is just made the
@@ -559,12 +559,12 @@ namespace Janus.Windows.ButtonBar
 			// clientArea.Bottom counts as inside.
 			if (point.Y < this.clientArea.Top || point.Y > this.clientArea.Bottom) 
 			{
-				if (this.GroupFromPoint(point.X, point.Y) != null)
+				if (this.b(point.X, point.Y) != null)
 					return Janus.Windows.ButtonBar.HitTest.ButtonBarGroup;
 			}
 			else
 			{
-				if (this.ItemFromPoint(point.X, point.Y)!=null)
+				if (this.a(point.X, point.Y)!=null)
 					return Janus.Windows.ButtonBar.HitTest.ButtonBarItem;
 			}
 			return Janus.Windows.ButtonBar.HitTest.None;
@@ -577,7 +577,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = Cursor.Position;
 			point = this.PointToClient(point);
-			return this.ItemFromPoint(point.X, point.Y);
+			return this.a(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -587,7 +587,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="y">Specifies the y-coordinate of the point relative to control's client area.</param>
 		public ButtonBarItem GetItemFromPoint(int x, int y)
 		{
-			return this.ItemFromPoint(x, y);
+			return this.a(x, y);
 		}
 
 		/// <summary>
@@ -596,7 +596,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="point">The point relative to the control's client area.</param>
 		public ButtonBarItem GetItemFromPoint(Point point)
 		{
-			return this.ItemFromPoint(point.X, point.Y);
+			return this.a(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -606,7 +606,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = Cursor.Position;
 			point = this.PointToClient(point);
-			return this.GroupFromPoint(point.X, point.Y);
+			return this.b(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -616,7 +616,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="y">Specifies the y-coordinate of the point relative to control's client area.</param>
 		public ButtonBarGroup GetGroupFromPoint(int x, int y)
 		{
-			return this.GroupFromPoint(x, y);
+			return this.b(x, y);
 		}
 
 		/// <summary>
@@ -625,7 +625,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="point">The point relative to the control's client area.</param>
 		public ButtonBarGroup GetGroupFromPoint(Point point)
 		{
-			return this.GroupFromPoint(point.X, point.Y);
+			return this.b(point.X, point.Y);
 		}
 
 		#endregion
@@ -702,8 +702,8 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Scrolls the current group back by one step. Every item of the group is shifted, and the
-		/// first visible item (selectedItem) moves back to the item at selectedItem's index. Returns without
-		/// change when selectedItem is null or no item has that index.
+		/// first visible item (firstVisibleItem) moves back to the item at firstVisibleItem's index. Returns without
+		/// change when firstVisibleItem is null or no item has that index.
 		/// </summary>
 		internal void UpScroll()
 		{
@@ -724,14 +724,14 @@ namespace Janus.Windows.ButtonBar
 				horizontal = true;
 			}
 
-			lastItem = this.GetLastItem(this.activeGroup);
+			lastItem = this.i(this.activeGroup);
 
-			if (this.selectedItem == null) 
+			if (this.firstVisibleItem == null) 
 			{
 				return;
 			}
 
-			firstItem = this.GetItemByIndex(this.selectedItem.index);
+			firstItem = this.c(this.firstVisibleItem.index);
 			
 			if (firstItem == null) 
 			{
@@ -860,14 +860,14 @@ namespace Janus.Windows.ButtonBar
 			// top-left corner, offset by one pixel. Otherwise it is the item found by index above.
 			if (!horizontal || this.activeGroup.View == ButtonBarView.LargeIcons) 
 			{
-				selectedItem = firstItem;
+				firstVisibleItem = firstItem;
 			} 
 			else 
 			{
-				selectedItem = this.ItemFromPoint(this.clientArea.Left + 1, this.clientArea.Top + 1);
+				firstVisibleItem = this.a(this.clientArea.Left + 1, this.clientArea.Top + 1);
 			}
 			// At index 0 there is nothing left to scroll back to, so the up button is hidden.
-			if (this.selectedItem != null && this.selectedItem.Index == 0) 
+			if (this.firstVisibleItem != null && this.firstVisibleItem.Index == 0) 
 			{
 				this.primaryHelper.ButtonVisible = false;
 			}		

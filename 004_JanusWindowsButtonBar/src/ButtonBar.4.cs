@@ -48,7 +48,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (group.Visible)
 					{
-						groupWidth = this.a(graphics, group, style);
+						groupWidth = this.MeasureGroupHeight(graphics, group, style);
 						Rectangle r = new Rectangle(left, top, groupWidth, height);
 						group.SetHeaderBounds(r);
 
@@ -466,7 +466,7 @@ namespace Janus.Windows.ButtonBar
 							// is a new object.
 							ButtonBarFormatStyle groupStyle = baseStyle.Merge(group.FormatStyle);
 
-							groupHeight = this.a(graphics, group, groupStyle);
+							groupHeight = this.MeasureGroupHeight(graphics, group, groupStyle);
 							if (groupStyle != baseStyle)
 							{
 								groupStyle.DisposeResources();
@@ -906,10 +906,10 @@ namespace Janus.Windows.ButtonBar
 						wasSelected = true;
 					}
 
-					groups.mj = false;		//dont raise events while removing and inserting the object
+					groups.raiseEvents = false;		//dont raise events while removing and inserting the object
 					groups.Remove(dragGroup);
 					groups.Insert(targetIndex, dragGroup);
-					groups.mj = true;
+					groups.raiseEvents = true;
 
 					if (wasSelected)
 					{

@@ -304,7 +304,7 @@ namespace Janus.Windows.ButtonBar
 					internalImageList.Images[2], internalImageList.Images[3]);
 				
 			imgLocation = Point.Empty;
-			this.DrawControlBackground(e.Graphics, e.ClipRectangle, true);
+			this.a(e.Graphics, e.ClipRectangle, true);
 			
 			OnGroupMouseInvalidated();
 			OnAfterPaint();
@@ -639,7 +639,7 @@ namespace Janus.Windows.ButtonBar
 		internal void DrawAreaBackground(Graphics g, ButtonBarArea area, object obj)
 		{
 			if (area == ButtonBarArea.ButtonBar) {
-				DrawControlBackground(g, this.ClientRectangle, false);
+				a(g, this.ClientRectangle, false);
 				return;
 			}
 

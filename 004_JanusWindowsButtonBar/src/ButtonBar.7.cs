@@ -260,7 +260,7 @@ namespace Janus.Windows.ButtonBar
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, group, group.Bounds, r8, true);
+					DrawGroup(grfx, group, group.Bounds, r8, true);
 
 				// A per-group style is passed to d() only when it differs from r4, so the shared
 				// header style survives the loop. r4 is handled the same way after the loop.
@@ -336,7 +336,7 @@ namespace Janus.Windows.ButtonBar
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, rec, groupStyle.GetBackBrush(rec), clipRectangle);
+					DrawControlBackground(grfx, rec, groupStyle.GetBackBrush(rec), clipRectangle);
 				myReg.Dispose();
 				// The clip is set back to clientArea before any item is drawn, so items never paint past
 				// clientArea even though the background did.
@@ -352,7 +352,7 @@ namespace Janus.Windows.ButtonBar
 					handled = e.Handled;
 				}
 				if (!handled)
-					a(grfx, clientArea, groupStyle.GetBackBrush(clientArea), clipRectangle);
+					DrawControlBackground(grfx, clientArea, groupStyle.GetBackBrush(clientArea), clipRectangle);
 			}
 
 			// The background's handled value must not carry over into the item loops.
@@ -389,7 +389,7 @@ namespace Janus.Windows.ButtonBar
 						handled = e.Handled;
 					}
 					if (!handled)
-						a(grfx, item, item.Boundaries, itemStyle, true);
+						DrawItem(grfx, item, item.Boundaries, itemStyle, true);
 
 					if (itemStyle != groupItemsFormatStyle)
 						itemStyle.DisposeResources();
@@ -1239,7 +1239,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					flatText = true;
 				}
-				a(grfx, groupStyle.BackColor, group.Text, textFont, stringFormat, textRectangle, flatText, groupStyle.ForeColorAlphaMode);
+				DrawString(grfx, groupStyle.BackColor, group.Text, textFont, stringFormat, textRectangle, flatText, groupStyle.ForeColorAlphaMode);
 			}
 			else
 			{
@@ -1291,7 +1291,7 @@ namespace Janus.Windows.ButtonBar
 			if (!item.Enabled || !Enabled || !activeGroup.Enabled)
 			{
 				textRectangle.Offset(1, 1);
-				a(grfx, System.Drawing.SystemColors.GrayText, item.Text, textFont, stringFormat, textRectangle, nst, itemFormatStyle.ForeColorAlphaMode);
+				DrawString(grfx, System.Drawing.SystemColors.GrayText, item.Text, textFont, stringFormat, textRectangle, nst, itemFormatStyle.ForeColorAlphaMode);
 			}
 			else
 			{

@@ -630,7 +630,7 @@ namespace Janus.Windows.ButtonBar
             {
                 // A layout whose rt() is not this control is rejected, as is one for which a() is
                 // false.
-                if ((value != null) && (value.rt() != this))
+                if ((value != null) && (value.GetButtonBar() != this))
                 {
                     throw new InvalidOperationException(global::b.a("ᒽᓑᓎᒉᓕᓊᓢᓘᓞᓝᓜᒉᓌᓘᓕᓕᓎᓌᓝᓒᓘᓗᒉᓘᓏᒉᓝᓑᓎᒉᓌᓘᓗᓝᓛᓘᓕ"));
                 }

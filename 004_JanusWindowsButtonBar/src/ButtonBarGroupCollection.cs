@@ -108,6 +108,12 @@ namespace Janus.Windows.ButtonBar
 				buttonBar.w();
 		}
 
+		/// <summary>
+		/// Off while the bar moves a group to another place (a Remove and an Insert): the bar is
+		/// not told, so its selection and layout stay as they are.
+		/// </summary>
+		internal bool raiseEvents = true;
+
 		private void Reindex()
 		{
 			for (int i = 0; i < Count; i++)
@@ -128,7 +134,7 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarGroup group = (ButtonBarGroup)value;
 			group.groupCollection = this;
 			Reindex();
-			if (buttonBar == null)
+			if (buttonBar == null || !raiseEvents)
 				return;
 			if (group.Container)
 				buttonBar.f(group);
@@ -138,7 +144,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnRemove(int index, object value)
 		{
 			// The bar moves its selection off a group before the group leaves.
-			if (buttonBar != null && buttonBar.SelectedGroup == value && Count > 1)
+			if (buttonBar != null && raiseEvents && buttonBar.SelectedGroup == value && Count > 1)
 				buttonBar.a((ButtonBarGroup)value, false);
 		}
 
@@ -147,7 +153,7 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarGroup group = (ButtonBarGroup)value;
 			group.groupCollection = null;
 			Reindex();
-			if (buttonBar == null)
+			if (buttonBar == null || !raiseEvents)
 				return;
 			if (buttonBar.SelectedGroup == group)
 				buttonBar.SelectedGroup = Count > 0 ? this[0] : null;

@@ -273,7 +273,7 @@ namespace Janus.Windows.ButtonBar.Design
       }
 
       node = new TreeNode(text, 2, 2);
-      if (layout.ns)
+      if (layout.IsCurrentLayout)
       {
         node.SelectedImageIndex = 3;
         node.ImageIndex = 3;
@@ -359,7 +359,7 @@ namespace Janus.Windows.ButtonBar.Design
           {
             layout.Update();
           }
-          ButtonBarLayout copy = layout.CloneLayout(true);
+          ButtonBarLayout copy = (ButtonBarLayout)layout.Clone();
           copy.Key = "Copy of " + layout.Key;
           // When "Copy of X" is taken, a number is appended: "Copy of X1", then "Copy of X2", and
           // so on until one is free. Copying the root node dereferences a null collection, and the
