@@ -320,9 +320,9 @@ namespace Janus.Windows.TimeLine
             {
                 ((IEditableObject)dataItem).BeginEdit();
             }
-            a(dataItem, z(), item.StartTime, item.rowIndex);
-            a(dataItem, A(), item.EndTime, item.rowIndex);
-            a(dataItem, B(), item.Text, item.rowIndex);
+            SetItemValue(dataItem, GetStartTimeMember(), item.StartTime, item.rowIndex);
+            SetItemValue(dataItem, GetEndTimeMember(), item.EndTime, item.rowIndex);
+            SetItemValue(dataItem, GetTextMember(), item.Text, item.rowIndex);
             // fieldIndex counts every field in fields order, including fields with no stored value,
             // so each field keeps its numbered name. A null value leaves that field unchanged. For
             // example, if only fields 0 and 2 have stored values, those two are written and field
@@ -333,7 +333,7 @@ namespace Janus.Windows.TimeLine
                 object propertyValue = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + fieldIndex, field.Type, null);
                 if (propertyValue != null)
                 {
-                    a(dataItem, field.DataMember, propertyValue, item.rowIndex);
+                    SetItemValue(dataItem, field.DataMember, propertyValue, item.rowIndex);
                 }
                 fieldIndex++;
             }
@@ -1075,9 +1075,9 @@ namespace Janus.Windows.TimeLine
                 }
                 DateTime startTime = item.StartTime;
                 DateTime endTime = item.EndTime;
-                a(newObject, z(), startTime, this.listManager.Position);
-                a(newObject, A(), endTime, this.listManager.Position);
-                a(newObject, B(), item.Text, this.listManager.Position);
+                SetItemValue(newObject, GetStartTimeMember(), startTime, this.listManager.Position);
+                SetItemValue(newObject, GetEndTimeMember(), endTime, this.listManager.Position);
+                SetItemValue(newObject, GetTextMember(), item.Text, this.listManager.Position);
                 this.listManager.EndCurrentEdit();
                 // A supplied object is added to the list with the list events unwired and binding
                 // suspended, so neither ListChanged nor ItemChanged is handled for it.
