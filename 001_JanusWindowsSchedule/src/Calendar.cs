@@ -187,9 +187,9 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>
 		/// UnmanagedCode permission is asserted to build the popup selector. If that is refused, a
-		/// plain MonthSelector is used instead.
+		/// plain JNSX is used instead.
 		/// </summary>
-		private MonthSelector CreateActiveControl()
+		private JNSX CreateActiveControl()
 		{
 			SecurityPermission permission = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			permission.Assert();
@@ -199,7 +199,7 @@ namespace Janus.Windows.Schedule
 			}
 			catch (SecurityException)
 			{
-				return new MonthSelector();
+				return new JNSX();
 			}
 			finally
 			{
@@ -207,9 +207,9 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private MonthSelector CreateMonthSelector()
+		private JNSX CreateMonthSelector()
 		{
-			return new MonthSelectorPopup();
+			return new JNSAX();
 		}
 
 		/// <summary>
@@ -1513,15 +1513,15 @@ namespace Janus.Windows.Schedule
 			if (isSelected)
 			{
 				if (this.ContainsFocus || this.hideSelection == Janus.Windows.Schedule.HideSelection.Highlight)
-					return selectedFormatStyle.GetBackgroundBrush(this.ForeColor);
+					return selectedFormatStyle.GetForeBrush(this.ForeColor);
 				if (this.hideSelection == Janus.Windows.Schedule.HideSelection.HighlightInactive)
-					return inactiveFormatStyle.GetBackgroundBrush(this.ForeColor);
+					return inactiveFormatStyle.GetForeBrush(this.ForeColor);
 			}
 
 			if (day.IsTrailing)
-				return trailingFormatStyle.GetBackgroundBrush(this.ForeColor);
+				return trailingFormatStyle.GetForeBrush(this.ForeColor);
 			else
-				return normalFormatStyle.GetBackgroundBrush(this.ForeColor);
+				return normalFormatStyle.GetForeBrush(this.ForeColor);
 		}
 
 		/// <summary>
@@ -1553,7 +1553,7 @@ namespace Janus.Windows.Schedule
 
             this.pen = new Pen(System.Windows.Forms.ControlPaint.Dark(this.HeadersFormatStyle.BackColor,0f));
 			System.Globalization.DateTimeFormatInfo currentInfo =  System.Globalization.DateTimeFormatInfo.CurrentInfo;
-			this.bBackgroundColor = usedStyleLight.GetBackgroundBrush(this.ForeColor);
+			this.bBackgroundColor = usedStyleLight.GetForeBrush(this.ForeColor);
 
 			// The font used to the week name.
 			Font fontUsed = usedStyleLight.GetFont(this.Font);
@@ -2045,7 +2045,7 @@ namespace Janus.Windows.Schedule
 
 		private void DrawMonthHeader(Graphics g, CalendarMonth month, Rectangle rc, ScheduleFormatStyle fsUsed)
 		{
-			this.DrawHeaderText(g,month.Text,fsUsed.GetFont(this.HeaderFont),fsUsed.GetBackgroundBrush(this.ForeColor),(RectangleF)rc,StringAlignment.Center,StringAlignment.Center);
+			this.DrawHeaderText(g,month.Text,fsUsed.GetFont(this.HeaderFont),fsUsed.GetForeBrush(this.ForeColor),(RectangleF)rc,StringAlignment.Center,StringAlignment.Center);
 		}
 
 		#endregion
@@ -4385,7 +4385,7 @@ namespace Janus.Windows.Schedule
 		private System.ComponentModel.IContainer lifetimeContainer;
 		private DateRange dateRange;
 		private System.Windows.Forms.Timer subMonthTimer;
-		private MonthSelector monthSelector;
+		private JNSX monthSelector;
 		private CalendarMonth[,] months;
 		private ScheduleLicenseProvider.ScheduleLicense m_License;
 		private Cursor cursorUsed;

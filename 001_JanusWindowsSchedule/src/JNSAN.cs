@@ -101,6 +101,8 @@ namespace Janus.Windows.Schedule
 			[DllImport("gdi32.dll")]
 			internal static extern int GetDeviceCaps(IntPtr hdc, int nIndex);
 			[DllImport("user32.dll")]
+			internal static extern IntPtr SetParent(IntPtr hWndChild, IntPtr hWndNewParent);
+			[DllImport("user32.dll")]
 			internal static extern bool ShowWindow(IntPtr hWnd, int nCmdShow);
 			[DllImport("user32.dll")]
 			internal static extern IntPtr LoadCursor(IntPtr hInstance, uint lpCursorName);
@@ -190,6 +192,12 @@ namespace Janus.Windows.Schedule
 		{
 			try { return Native.GetDeviceCaps(hdc, index); }
 			catch (Exception e) { if (Missing(e)) return 0; throw; }
+		}
+
+		internal static IntPtr SetParent(IntPtr child, IntPtr newParent)
+		{
+			try { return Native.SetParent(child, newParent); }
+			catch (Exception e) { if (Missing(e)) return IntPtr.Zero; throw; }
 		}
 
 		internal static bool ShowWindow(IntPtr hWnd, int cmdShow)

@@ -28,19 +28,19 @@ namespace Janus.Windows.Schedule
 
 		internal override void Drop(Point pt, Size szHeader, DateTime month)
 		{
-			this.qw				= true;
-			qv = szHeader.Height;
+			_isDropped				= true;
+			_rowHeight = szHeader.Height;
 			// The popup is shifted up three header heights so the given month sits in the middle
 			// of a seven-row list. The start month is three months earlier for the same reason.
-			pt.Y = pt.Y - qv * 3 - 1;
+			pt.Y = pt.Y - _rowHeight * 3 - 1;
 			szHeader.Height = szHeader.Height * 7 + 2;
 			base.Size			= szHeader;
 		
-			rb					= month.AddMonths(-3);
+			_displayMonth					= month.AddMonths(-3);
 
-			lp_hWndOld			= JNSAN.azj(Handle, IntPtr.Zero);
+			lp_hWndOld			= JNSAN.SetParent(Handle, IntPtr.Zero);
 			// HWND_TOPMOST with no move, no size and show window.
-			JNSAN.a(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
+			JNSAN.SetWindowPos(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
 			base.Location		= pt;		
 			JNSAD.b(this, true);
 		}
@@ -49,12 +49,12 @@ namespace Janus.Windows.Schedule
 		{
 			Visible = false;
 			// The saved handle is restored, undoing what was set at drop time.
-			JNSAN.azj(Handle, lp_hWndOld);
-			qp.Enabled			= false;
+			JNSAN.SetParent(Handle, lp_hWndOld);
+			_timer.Enabled			= false;
 			JNSAD.b(this, false);
-			qw					= false;
-			if (qq != null)
-				qq.a(b());
+			_isDropped					= false;
+			if (_selectionCallback != null)
+				_selectionCallback(_SelectedValue);
 		}
 
 		/// <summary>

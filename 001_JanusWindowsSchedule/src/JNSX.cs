@@ -36,6 +36,8 @@ namespace Janus.Windows.Schedule
 		private object _selectedValue ;
 		internal DateTime _displayMonth ;
 		private Calendar.MonthRelationToMouse _relationToMouse ;
+		// Told the chosen month when the list closes.
+		internal Calendar.CalendarSelObject _selectionCallback;
 	
 		internal JNSX()
 		{
@@ -149,6 +151,34 @@ namespace Janus.Windows.Schedule
 		/// Closes and hids the control
 		/// </summary>
 		/// <param name="cancel"></param>
+		internal Calendar Calendar
+		{
+			get { return _calendar; }
+			set { _calendar = value; }
+		}
+
+		internal DateTime MinDate
+		{
+			get { return _minDate; }
+			set { _minDate = value; }
+		}
+
+		internal DateTime MaxDate
+		{
+			get { return _maxDate; }
+			set { _maxDate = value; }
+		}
+
+		internal bool IsDropped
+		{
+			get { return _isDropped; }
+		}
+
+		internal void SetSelectionCallback(Calendar.CalendarSelObject callback)
+		{
+			_selectionCallback = callback;
+		}
+
 		internal virtual void UnDrop (bool cancel)
 		{
 			// Guards against reentry while _CloseDropDown is tearing the window down, since hiding
@@ -161,7 +191,7 @@ namespace Janus.Windows.Schedule
 			_isDropped=false;
 			// The calendar receives the final selection, which is DateTime.MinValue when the mouse
 			// was released outside the list.
-			if (_calendar != null) { _calendar._UpdateMouse(_selectedValue) ; }
+			if (_calendar != null) { _calendar.YearSelectionChanged(_selectedValue) ; }
 			}
 
 		/// <summary>
@@ -253,13 +283,13 @@ namespace Janus.Windows.Schedule
 				{	if (dt.Month == ((DateTime) _selectedValue).Month 
 						&& dt.Year == ((DateTime) _selectedValue).Year) 
 					{ 
-						Brush bgB = _windowStyle.GetForeBrush(tmp);
+						Brush bgB = _windowStyle.GetBackgroundBrush(tmp);
 						if (bgB != null)
 						{
 							g.FillRectangle(bgB,tmp);
 						}
 		
-						g.DrawString (dt.ToString("MMMM y" , System.Windows.Forms.Application.CurrentCulture), this.Font , _windowStyle._Background(SystemColors.Highlight), (RectangleF ) tmp, sf);
+						g.DrawString (dt.ToString("MMMM y" , System.Windows.Forms.Application.CurrentCulture), this.Font , _windowStyle.GetForeBrush(SystemColors.Highlight), (RectangleF ) tmp, sf);
 						continue;
 					}
 				}
