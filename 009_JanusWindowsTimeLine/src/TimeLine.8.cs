@@ -492,7 +492,7 @@ namespace Janus.Windows.TimeLine
 						case 8:
 						case 12:
 	                        {
-	                            base.HScroll.f(this.horizontalScrollValue);
+	                            base.HScroll.Value = this.horizontalScrollValue;
 	                            return;
 	                        }
 					}
@@ -503,7 +503,7 @@ namespace Janus.Windows.TimeLine
 	                    row = this.topRow.NodeIndex;
 	                }
 
-	                base.VScroll.f(row);
+	                base.VScroll.Value = row;
 					return;
 				}
 
@@ -513,17 +513,15 @@ namespace Janus.Windows.TimeLine
 					{
 						case 7:
 						{
-							// At either end of the range (e() or n()), xa is moved one d() inward
-							// and o() is applied before horizontalScrollValue is resynced.
+							// At either end of the range (Minimum or Maximum), the value is moved one
+							// LargeChange inward before horizontalScrollValue is resynced.
 							if (base.HScroll.Value == base.HScroll.Minimum)
 							{
-								base.HScroll.xa = base.HScroll.Minimum + base.HScroll.LargeChange;
-								base.HScroll.o();
+								base.HScroll.Value = base.HScroll.Minimum + base.HScroll.LargeChange;
 							}
 							if (base.HScroll.Value == base.HScroll.Maximum)
 							{
-								base.HScroll.xa = base.HScroll.Maximum - base.HScroll.LargeChange;
-								base.HScroll.o();
+								base.HScroll.Value = base.HScroll.Maximum - base.HScroll.LargeChange;
 							}
 							this.horizontalScrollValue = base.HScroll.Value;
 							return;
@@ -1152,11 +1150,11 @@ namespace Janus.Windows.TimeLine
 				case ScrollEventType.LargeDecrement:
 					// Integer division drops any remainder, so 200 / 40 gives 5 and 230 / 40 also
 					// gives 5.
-					factor = -base.HScroll.LargeChange / base.HScroll.f();
+					factor = -base.HScroll.LargeChange / base.HScroll.SmallChange;
 					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.LargeIncrement:
-					factor = (base.HScroll.LargeChange / base.HScroll.f());
+					factor = (base.HScroll.LargeChange / base.HScroll.SmallChange);
 					pscap = this.intervalWidth;
 					break;
 				case ScrollEventType.ThumbPosition:
