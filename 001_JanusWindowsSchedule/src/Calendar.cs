@@ -2416,7 +2416,7 @@ namespace Janus.Windows.Schedule
 						if (day != null)
 						{
 							day.SetBolded(true);
-							this.boldedDates.AddDate(dtCurrent);
+							this.boldedDates.Add(dtCurrent);
 						}
 						dtCurrent = dtCurrent.AddDays(1);
 					}
@@ -3745,7 +3745,7 @@ namespace Janus.Windows.Schedule
 					this.selectionStyle = value;
 					if (this.selectionStyle == CalendarSelectionStyle.Range)
 					{
-						if (this.selectionRange.IsEmpty)
+						if (this.selectionRange.IsEmpty())
 						{
 							this.SelectionRange = new DateRange(this.currentDay, this.currentDay);
 							return;
@@ -3950,7 +3950,7 @@ namespace Janus.Windows.Schedule
 					return;
 
 				CalendarDay day;
-				if (!this.selectionRange.IsEmpty)
+				if (!this.selectionRange.IsEmpty())
 				{
 					for (dt = this.selectionRange.Start; dt <= this.selectionRange.End; dt = dt.AddDays(1))
 					{
@@ -3970,7 +3970,7 @@ namespace Janus.Windows.Schedule
 				if (range.End == DateTime.MinValue)
 					range.End = range.Start;
 				this.selectionRange = range;
-				if (!this.selectionRange.IsEmpty)
+				if (!this.selectionRange.IsEmpty())
 				{
 					for (dt = this.selectionRange.Start; dt <= this.selectionRange.End; dt = dt.AddDays(1))
 					{
@@ -4038,7 +4038,7 @@ namespace Janus.Windows.Schedule
 			// moves over one day do no work.
 			if (range.Start == this.lastSelectionRange.Start && range.End == this.lastSelectionRange.End && this.datesSelected.Count > 0)
 				return;
-			if (removePrevious && !this.lastSelectionRange.IsEmpty)
+			if (removePrevious && !this.lastSelectionRange.IsEmpty())
 				this.RemoveSelectionRange(this.lastSelectionRange);
 			this.lastSelectionRange = range;
 			DateTime dt;
@@ -4066,7 +4066,7 @@ namespace Janus.Windows.Schedule
 				this.lastSelectionRange.Start = this.lastSelectionRange.End;
 			if (this.lastSelectionRange.End == DateTime.MinValue)
 				this.lastSelectionRange.End = this.lastSelectionRange.Start;
-			if (!this.lastSelectionRange.IsEmpty)
+			if (!this.lastSelectionRange.IsEmpty())
 			{
 				for (dt = this.lastSelectionRange.Start; dt <= this.lastSelectionRange.End; dt = dt.AddDays(1))
 				{
@@ -4179,7 +4179,7 @@ namespace Janus.Windows.Schedule
 						{
 							day.SetBolded(true);
 							if (!this.boldedDates.Contains(dt))
-								this.boldedDates.AddDate(dt);
+								this.boldedDates.Add(dt);
 						}
 					}
 				}

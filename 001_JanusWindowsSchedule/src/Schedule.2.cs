@@ -465,7 +465,7 @@ namespace Janus.Windows.Schedule
 
 					if (View == ScheduleView.DayView)
 					{
-						dates.UpdateItems();
+						dates._updateResult();
 					}
 					else if (View == ScheduleView.WorkWeek)
 					{
@@ -798,7 +798,7 @@ namespace Janus.Windows.Schedule
 					#endregion
 					BuildTimeRangeList();
 					if (value == ScheduleView.DayView || value == ScheduleView.WeekView)
-						this.dates.UpdateItems();
+						this.dates._updateResult();
 
 					#region -> Set the workWeek property
 					// WorkWeek is laid out as a day view. zk keeps WorkWeek as the public value,
@@ -830,7 +830,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (view == ScheduleView.DayView)
 					{
-						dates.UpdateItems(currentDate);
+						dates._updateResult(currentDate);
 						CreateDayArea();
 					}
 

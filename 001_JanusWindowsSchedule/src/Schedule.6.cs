@@ -401,7 +401,7 @@ namespace Janus.Windows.Schedule
                     {
                         return;
                     }
-                    this.dates.RemoveDateAt(0);
+                    this.dates._remove(0);
                     this.dates.Add(next);
                     return;
                 }
@@ -439,7 +439,7 @@ namespace Janus.Windows.Schedule
                     {
                         return;
                     }
-                    this.dates.RemoveDateAt(this.dates.Count - 1);
+                    this.dates._remove(this.dates.Count - 1);
                     this.dates.Add(previous);
                     return;
                 }
@@ -546,7 +546,7 @@ namespace Janus.Windows.Schedule
             }
             int num = 7;
             DateRange dateRange = this.DateRange;
-            this.dates.ClearDates();
+            this.dates._clear();
             if (this.view == ScheduleView.MonthView)
             {
                 // Month view shows weeks * 7 days, for example 5 weeks gives 35 days. Other views
@@ -572,7 +572,7 @@ namespace Janus.Windows.Schedule
                 }
                 for (int i = 0; i < num; i++)
                 {
-                    this.Dates.AddDate(dateTime);
+                    this.Dates.Add(dateTime);
                     dateTime = dateTime.AddDays(1.0);
                 }
                 DateRange dateRange2 = this.DateRange;
