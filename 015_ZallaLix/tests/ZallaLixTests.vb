@@ -84,4 +84,26 @@ Public Class StandInTests
         Assert.Equal("Springfield", back.MainLocation.City)
         Assert.Equal("admin", back.OwnerID)
     End Sub
+
+    <Fact>
+    Public Sub GetNextUniqueCodeHandsOutDistinctCodes()
+        Dim da As New SYSATRABase("TalneVio LLC", "TalneVio")
+        Dim first As Long = da.GetNextUniqueCode("tblProperty", "PropertyUC")
+        Dim second As Long = da.GetNextUniqueCode("tblProperty", "PropertyUC")
+        Assert.True(first > 0)
+        Assert.NotEqual(first, second)
+    End Sub
+
+    <Fact>
+    Public Sub AdminSettingsAreWrittenAndReadBack()
+        Dim da As New SYSATRAAdmin("TalneVio LLC", "TalneVio")
+        Dim settings As clsAdmin.clsCompanySettings = da.GetAdminCompanySettings()
+        settings.PrivateContacts = "True"
+        settings.PrivateProperties = "False"
+        da.UpdateAdminCompanySettings(settings)
+
+        Dim back As clsAdmin.clsCompanySettings = da.GetAdminCompanySettings()
+        Assert.True(CBool(back.PrivateContacts))
+        Assert.False(CBool(back.PrivateProperties))
+    End Sub
 End Class
