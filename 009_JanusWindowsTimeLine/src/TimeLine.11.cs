@@ -43,7 +43,7 @@ namespace Janus.Windows.TimeLine
 			drawFromItem = GetColumnIndexByX(rectClient.Left);
 			foreach (TimeLineItem currentItem in paintedItems)
 			{
-				if (currentItem.Visible)
+				if (currentItem.Visible_)
 				{
 					rMerged = Rectangle.Intersect(viewRectangle, Utilities.ToRectangle(currentItem.proposedLayoutRectangle));
 					if (!rMerged.IsEmpty)
@@ -846,7 +846,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
-				RowInfo parentRow = GetRowInfo(item.GroupRow);
+				RowInfo parentRow = GetRowInfo(item.ParentRow);
 				if (parentRow != null && parentRow.RowType == RowType.Record && parentRow.Parent.RowInfo != null)
 				{
 					parentRow = parentRow.Parent.RowInfo;

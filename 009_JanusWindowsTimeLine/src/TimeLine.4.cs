@@ -119,7 +119,7 @@ namespace Janus.Windows.TimeLine
                 base.Update();
                 if (value != null)
                 {
-                    visibleEditorItem = HitTest((int)focusedItem.ItemRect.Location.X, (int)focusedItem.ItemRect.Location.Y);
+                    visibleEditorItem = HitTest((int)focusedItem.proposedLayoutRectangle.Location.X, (int)focusedItem.proposedLayoutRectangle.Location.Y);
                 }
             }
         }

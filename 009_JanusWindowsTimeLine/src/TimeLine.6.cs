@@ -79,7 +79,7 @@ namespace Janus.Windows.TimeLine
                 {
                     // GetItemFieldValue returns null on a failed lookup, so an unreadable field
                     // groups as a null value instead of throwing.
-                    item.CachedFieldValues.SetValue(this.GetItemFieldValue(item, g.Field), g._index);
+                    item.CachedFieldValues.SetValue(this.GetItemFieldValue(item, g.Field), g.Index);
                 }
                 this.groupBuilder.Children.Add(_parentRow);
             }
@@ -342,13 +342,13 @@ namespace Janus.Windows.TimeLine
             {
                 if (gr.RowType == RowType.Group)
                 {
-                    if (visible || gr.GroupRow.Group._index <= lastGroupIndex)
+                    if (visible || gr.GroupRow.Group.Index <= lastGroupIndex)
                     {
                         gr.NodeIndex = indexedGroupRows.Count;
                         // With ShowLastGroupAsRowHeader, group rows of the deepest level are not
                         // listed themselves and do not change lastGroupIndex's effect on
                         // visibility, which is forced back to true so their contents show.
-                        if ((gr.GroupRow.Group._index != groups.Count - 1) || (!this.ShowLastGroupAsRowHeader))
+                        if ((gr.GroupRow.Group.Index != groups.Count - 1) || (!this.ShowLastGroupAsRowHeader))
                         {
                             indexedGroupRows.Add(gr);
                             visible = gr.Expanded;
@@ -357,7 +357,7 @@ namespace Janus.Windows.TimeLine
                         {
                             visible = true;
                         }
-                        lastGroupIndex = gr.GroupRow.Group._index;
+                        lastGroupIndex = gr.GroupRow.Group.Index;
 
                         // Item rows are collected here only when the level has no GroupHeaderPanel
                         // and the group is open. Each one gets the number of group rows listed so
@@ -948,7 +948,7 @@ namespace Janus.Windows.TimeLine
                 // only removed from the collection.
                 if (timeLineObject.Item != null)
                 {
-                    timeLineObject.Item._selected = false;
+                    timeLineObject.Item.selected = false;
                 }
                 this.selectedItems.Remove(timeLineObject);
             }

@@ -633,7 +633,7 @@ namespace Janus.Windows.TimeLine
 						draggedItems.Add(test);
 						if (dragItem.Item == focusedItem)
 							draggedItem = test;
-						dragItem.Item.IsSelectedInternal = false;
+						dragItem.Item.selected = false;
 					}
 					else
 						if (ide.Item == focusedItem)
@@ -675,7 +675,7 @@ namespace Janus.Windows.TimeLine
 			// Reselects the items deselected above, whether the drag was dropped or cancelled.
 			foreach (TimeLineItem x in draggedItems)
 			{
-				x.BoundItem.IsSelectedInternal = true;
+				x.BoundItem.selected = true;
 			}
 
 			dragging = false;

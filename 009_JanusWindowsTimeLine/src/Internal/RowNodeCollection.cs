@@ -207,7 +207,7 @@ namespace Janus.Windows.TimeLine.Internal
 			foreach (RowNode node in innerList)
 			{
 				groupMatch =
-					Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.Index), node.Item, null,
+					Utilities.CompareByInterval(row.Record.CachedFieldValues[this.associatedGroup.Index], node.Item, null,
 								 this.Group.GroupInterval) == 0;
 
 				if (groupMatch)
@@ -245,7 +245,7 @@ namespace Janus.Windows.TimeLine.Internal
 				bool done = false;
 				for (int cont = 0; cont < this.innerList.Count; cont++)
 				{
-					c = Utilities.CompareByInterval(row.Record.arg(this.associatedGroup.Index), this[cont].Item, null, this.Group.GroupInterval);
+					c = Utilities.CompareByInterval(row.Record.CachedFieldValues[this.associatedGroup.Index], this[cont].Item, null, this.Group.GroupInterval);
 					// Flips the comparison for descending groups so the same "insert before first
 					// c <= 0" rule applies.
 					if (this.associatedGroup.SortOrder == SortOrder.Descending)
