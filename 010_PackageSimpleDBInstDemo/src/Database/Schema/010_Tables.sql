@@ -558,7 +558,9 @@ CREATE TABLE [dbo].[tblAppointments] (
 	[DateTimeModified] varchar(255) NULL,
 	[RecurrencePattern] text NULL,
 	[Deleted] bit NULL DEFAULT 0,
-	[AppointmentLayout] text NULL
+	[AppointmentLayout] text NULL,
+	[AlreadySynched] bit NULL DEFAULT 0,
+	[SavedInOutlook] bit NULL DEFAULT 0
 )
 GO
 
@@ -1118,7 +1120,7 @@ CREATE TABLE [dbo].[tblDocTemplates] (
 GO
 
 CREATE TABLE [dbo].[tblDocuments] (
-	[DocumentUC] int NOT NULL PRIMARY KEY,
+	[DocumentUC] int NOT NULL,
 	[DocumentDescription] nvarchar(300) NULL,
 	[DocumentTableUC_FK] int NULL,
 	[DocumentRecordUC_FK] int NULL,
@@ -1137,7 +1139,11 @@ CREATE TABLE [dbo].[tblDocuments] (
 	[DocumentName] nvarchar(100) NULL,
 	[DocumentDateTimeEntered] varchar(255) NULL,
 	[DocumentDateTimeModified] varchar(255) NULL,
-	[Description] varchar(100) NULL
+	[Description] varchar(100) NULL,
+	[DocumentIsMain] bit NULL DEFAULT 0,
+	[DocumentIsSetup] bit NULL DEFAULT 0,
+	[DocumentSensitivityUC] int NULL,
+	[DocumentCopyNumber] int NULL
 )
 GO
 
@@ -1171,7 +1177,7 @@ CREATE TABLE [dbo].[tblEmailTemplates] (
 	[EmailTemplateDateTimeModified] varchar(255) NULL,
 	[EmailTemplateWhoEnteredUserLoginID_FK] varchar(50) NULL,
 	[EmailTemplateWhoModifiedUserLoginID_FK] varchar(50) NULL,
-	[EmailTemplateMessage] varchar(255) NULL
+	[EmailTemplateMessage] ntext NULL
 )
 GO
 
@@ -2011,7 +2017,9 @@ CREATE TABLE [dbo].[tblToDoItemRelatedUsers] (
 	[ToDoLayout] text NULL,
 	[ToDoItemUC_FK] int NULL,
 	[UserID_FK] varchar(50) NULL,
-	[ToDoLayoutModified] varchar(255) NULL
+	[ToDoLayoutModified] varchar(255) NULL,
+	[OutlookAlreadySynched] bit NULL DEFAULT 0,
+	[SavedInOutlook] bit NULL DEFAULT 0
 )
 GO
 
