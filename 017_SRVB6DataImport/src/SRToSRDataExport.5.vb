@@ -64,7 +64,7 @@ Partial Public Class SRToSRDataExport
                 RelatedTables = Split(SRREC.RelatedContacts, ",")
                 SRREC.RelatedContacts = ""
                 For j = LBound(RelatedTables) To UBound(RelatedTables)
-                    strNewUC = GetNewUC(eOldTableUniqueCodes.etblAddressBook, RelatedTables(j))
+                    strNewUC = GetNewUC(FenriLio.Enums.eTables.eContactTable, RelatedTables(j))
                     If strNewUC <> "" Then
                         SRREC.RelatedContacts = SRREC.RelatedContacts & IIf(SRREC.RelatedContacts = "", "", ",") & strNewUC
                     End If
@@ -74,7 +74,7 @@ Partial Public Class SRToSRDataExport
                 RelatedTables = Split(SRREC.RelatedProperties, ",")
                 SRREC.RelatedProperties = ""
                 For j = LBound(RelatedTables) To UBound(RelatedTables)
-                    strNewUC = GetNewUC(eOldTableUniqueCodes.etblProperties, RelatedTables(j))
+                    strNewUC = GetNewUC(FenriLio.Enums.eTables.ePropertyTable, RelatedTables(j))
                     If strNewUC <> "" Then
                         SRREC.RelatedProperties = SRREC.RelatedProperties & IIf(SRREC.RelatedProperties = "", "", ",") & strNewUC
                     End If
@@ -86,7 +86,7 @@ Partial Public Class SRToSRDataExport
             If SRREC.StartDateTime <> "" And SRREC.EndDateTime <> "" Then
                 ' only export records that have a start and end date
                 SRBL.SaveAppointment(SRREC, True)
-                SaveNewUC(eNewTableUniqueCodes.etblAppointments, oldUC, SRREC.AppointmentsUC)
+                SaveNewUC(FenriLio.Enums.eTables.eAppointmentTable, oldUC, SRREC.AppointmentsUC)
             End If
 
         Next
@@ -146,7 +146,7 @@ Partial Public Class SRToSRDataExport
                 RelatedTables = Split(SRREC.RelatedContacts, ",")
                 SRREC.RelatedContacts = ""
                 For j = LBound(RelatedTables) To UBound(RelatedTables)
-                    strNewUC = GetNewUC(eOldTableUniqueCodes.etblAddressBook, RelatedTables(j))
+                    strNewUC = GetNewUC(FenriLio.Enums.eTables.eContactTable, RelatedTables(j))
                     If strNewUC <> "" Then
                         SRREC.RelatedContacts = SRREC.RelatedContacts & IIf(SRREC.RelatedContacts = "", "", ",") & strNewUC
                     End If
@@ -156,7 +156,7 @@ Partial Public Class SRToSRDataExport
                 RelatedTables = Split(SRREC.RelatedProperties, ",")
                 SRREC.RelatedProperties = ""
                 For j = LBound(RelatedTables) To UBound(RelatedTables)
-                    strNewUC = GetNewUC(eOldTableUniqueCodes.etblProperties, RelatedTables(j))
+                    strNewUC = GetNewUC(FenriLio.Enums.eTables.ePropertyTable, RelatedTables(j))
                     If strNewUC <> "" Then
                         SRREC.RelatedProperties = SRREC.RelatedProperties & IIf(SRREC.RelatedProperties = "", "", ",") & strNewUC
                     End If
@@ -165,7 +165,7 @@ Partial Public Class SRToSRDataExport
             SRREC.RelatedUsers = spec.NewUserLogin
             ' Unlike appointments, to-dos are saved whatever their dates.
             SRBL.SaveTodo(SRREC, True)
-            SaveNewUC(eNewTableUniqueCodes.etblToDoItems, oldUC, SRREC.ToDoItemUC)
+            SaveNewUC(FenriLio.Enums.eTables.eTodoTable, oldUC, SRREC.ToDoItemUC)
 
         Next
         SRBL1 = Nothing
@@ -222,7 +222,7 @@ Partial Public Class SRToSRDataExport
             SRREC.DocumentRecordUC_FK = GetNewUC(SRREC.DocumentTableUC_FK, SRREC.DocumentRecordUC_FK)
             SRBL.SaveDocument(SRREC, 0, False)
 
-            SaveNewUC(eNewTableUniqueCodes.etblDocuments, oldUC, SRREC.DocumentUC)
+            SaveNewUC(FenriLio.Enums.eTables.eDocumentTable, oldUC, SRREC.DocumentUC)
         Next
         SRBL1 = Nothing
         SRBL = Nothing

@@ -84,8 +84,8 @@ Partial Public Class SRToSRDataExport
     ''' Source and target connection settings, plus the login written onto every copied entry.
     ''' </summary>
     Public Class clsSRExportSpecifications
-        Public oldconfiginfo As SRVB6DataImport.[Global].Functions.Config.clsConfigInfo
-        Public newconfiginfo As SRVB6DataImport.[Global].Functions.Config.clsConfigInfo
+        Public oldconfiginfo As [Global].Functions.Config.clsConfigInfo
+        Public newconfiginfo As [Global].Functions.Config.clsConfigInfo
         Public NewUserLogin As String
     End Class
 

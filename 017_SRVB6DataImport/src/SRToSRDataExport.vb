@@ -18,12 +18,12 @@ Imports SRVB6DataImport.Global.Functions.Data
 
 Partial Public Class SRToSRDataExport
 
-    Public Event FinishedAllExports()
-    Public Event InitializedExport()
-    Public Event FinishedExportSet()
-    Public Event BeginningExportSet(ByVal totrecs As Integer, ByVal StartingMessage As String)
-    Public Event ExportError(ByVal errornumber As Integer, ByVal errormessage As String)
-    Public Event ProcessingExportSet(ByVal currentrecnum As Integer, ByVal totalrecs As Integer, ByVal CurrentProcessMessage As String)
+    Public Event FinishedAllExports As FinishedAllExportsEventHandler
+    Public Event InitializedExport As InitializedExportEventHandler
+    Public Event FinishedExportSet As FinishedExportSetEventHandler
+    Public Event BeginningExportSet As BeginningExportSetEventHandler
+    Public Event ExportError As ExportErrorEventHandler
+    Public Event ProcessingExportSet As ProcessingExportSetEventHandler
 
     Private NewUserABookUC As Long
     Private currentstepnumber, totalnumbersteps As Integer
@@ -113,31 +113,31 @@ Partial Public Class SRToSRDataExport
 
         Me.totalnumbersteps = 12
         Me.currentstepnumber = 1
-        UndoTable(srimportuc, eTables.tblContact)
+        UndoTable(srimportuc, eTables.eContactTable)
         Me.currentstepnumber = 2
         ' Each quote, bid or offer table is undone before its deal table, and all deal tables
         ' before tblDeal and then tblProperty. Keep this order when adding tables.
-        UndoTable(srimportuc, eTables.tblQuote)
+        UndoTable(srimportuc, eTables.eQuoteTable)
         Me.currentstepnumber = 3
-        UndoTable(srimportuc, eTables.tblDealFinancing)
+        UndoTable(srimportuc, eTables.eDealFinancingTable)
         Me.currentstepnumber = 4
-        UndoTable(srimportuc, eTables.tblBid)
+        UndoTable(srimportuc, eTables.eBidTable)
         Me.currentstepnumber = 5
-        UndoTable(srimportuc, eTables.tblDealBrokerage)
+        UndoTable(srimportuc, eTables.eDealBrokerageTable)
         Me.currentstepnumber = 6
-        UndoTable(srimportuc, eTables.tblLeasingOffer)
+        UndoTable(srimportuc, eTables.eLeaseTable)
         Me.currentstepnumber = 7
-        UndoTable(srimportuc, eTables.tblDealLeasing)
+        UndoTable(srimportuc, eTables.eDealLeasingTable)
         Me.currentstepnumber = 8
-        UndoTable(srimportuc, eTables.tblDeal)
+        UndoTable(srimportuc, eTables.eDealTable)
         Me.currentstepnumber = 9
-        UndoTable(srimportuc, eTables.tblProperty)
+        UndoTable(srimportuc, eTables.ePropertyTable)
         Me.currentstepnumber = 10
-        UndoTable(srimportuc, eTables.tblAppointment)
+        UndoTable(srimportuc, eTables.eAppointmentTable)
         Me.currentstepnumber = 11
-        UndoTable(srimportuc, eTables.tblToDo)
+        UndoTable(srimportuc, eTables.eTodoTable)
         Me.currentstepnumber = 12
-        UndoTable(srimportuc, eTables.tblDocument)
+        UndoTable(srimportuc, eTables.eDocumentTable)
 
         ' A cancelled undo keeps the import record and its map rows, so it can be started again
         ' with the same number.
@@ -187,29 +187,29 @@ Partial Public Class SRToSRDataExport
         Dim alltablecount As Long
 
         Select Case tableuc
-            Case eTables.tblAppointment
+            Case eTables.eAppointmentTable
                 tablestring = "Appointment"
-            Case eTables.tblToDo
+            Case eTables.eTodoTable
                 tablestring = "To Do"
-            Case eTables.tblContact
+            Case eTables.eContactTable
                 tablestring = "Contact"
-            Case eTables.tblDeal
+            Case eTables.eDealTable
                 tablestring = "Deal"
-            Case eTables.tblDealFinancing
+            Case eTables.eDealFinancingTable
                 tablestring = "Deal Financing"
-            Case eTables.tblDealBrokerage
+            Case eTables.eDealBrokerageTable
                 tablestring = "Deal Brokerage"
-            Case eTables.tblDealLeasing
+            Case eTables.eDealLeasingTable
                 tablestring = "Deal Leasing"
-            Case eTables.tblQuote
+            Case eTables.eQuoteTable
                 tablestring = "Quote"
-            Case eTables.tblBid
+            Case eTables.eBidTable
                 tablestring = "Bid"
-            Case eTables.tblLeasingOffer
+            Case eTables.eLeaseTable
                 tablestring = "Deal Leasing"
-            Case eTables.tblProperty
+            Case eTables.ePropertyTable
                 tablestring = "Property"
-            Case eTables.tblDocument
+            Case eTables.eDocumentTable
                 tablestring = "Document"
         End Select
 
@@ -229,30 +229,30 @@ Partial Public Class SRToSRDataExport
             RaiseEvent ProcessingExportSet(CInt(currentIndex), CInt(alltablecount), "Deleting " & tablestring & " " & currentIndex & " of " & alltablecount)
 
             Select Case tableuc
-                Case eTables.tblAppointment
+                Case eTables.eAppointmentTable
                     ' Appending "" turns a DBNull into an empty string, which Val reads as 0.
                     sub_app.DeleteAppointment(Val(dt.Rows(i).Item("UC") & ""), CurrentUserID)
-                Case eTables.tblToDo
+                Case eTables.eTodoTable
                     sub_t.DeleteToDo(Val(dt.Rows(i).Item("UC") & ""), CurrentUserID)
-                Case eTables.tblContact
+                Case eTables.eContactTable
                     sub_c.DeleteContact(Val(dt.Rows(i).Item("UC") & ""), CurrentUserID)
-                Case eTables.tblDeal
+                Case eTables.eDealTable
                     sub_d.DeleteDeal(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblDealFinancing
+                Case eTables.eDealFinancingTable
                     sub_df.DeleteDealFinancing(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblDealBrokerage
+                Case eTables.eDealBrokerageTable
                     sub_db.DeleteDealBrokerage(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblDealLeasing
+                Case eTables.eDealLeasingTable
                     sub_dl.DeleteDealLeasing(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblQuote
+                Case eTables.eQuoteTable
                     sub_q.DeleteDealFinancingQuote(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblBid
+                Case eTables.eBidTable
                     sub_b.DeleteDealBrokerageBid(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblLeasingOffer
+                Case eTables.eLeaseTable
                     sub_o.DeleteDealLeasingOffer(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblProperty
+                Case eTables.ePropertyTable
                     sub_p.DeletePropertyFake(Val(dt.Rows(i).Item("UC") & ""))
-                Case eTables.tblDocument
+                Case eTables.eDocumentTable
                     sub_doc.DeleteDocument(Val(dt.Rows(i).Item("UC") & ""))
             End Select
 

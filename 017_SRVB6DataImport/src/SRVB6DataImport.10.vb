@@ -731,9 +731,9 @@ Partial Public Class SRVB6DataImport
                 ' 2 to people, and any other value leaves DocTemplateTableUC_FK unset.
                 Dim screentablename As Object = dt.Rows(i).Item("Screen") & ""
                 If screentablename = 1 Then
-                    SRDocTemplate.DocTemplateTableUC_FK = eLogicalLookupTables.eProperty
+                    SRDocTemplate.DocTemplateTableUC_FK = eTables.ePropertyTable
                 ElseIf screentablename = 2 Then
-                    SRDocTemplate.DocTemplateTableUC_FK = eLogicalLookupTables.ePeople
+                    SRDocTemplate.DocTemplateTableUC_FK = eTables.eContactTable
                 End If
                 SRDocTemplate.DocTemplateDeleted = GetBooleanFromString(dt.Rows(i).Item("Deleted") & "")
 

@@ -53,7 +53,7 @@ Partial Public Class SRVB6DataImport
         If GetBooleanFromString(GetDataFromSql("SELECT Approved FROM Property WHERE PropertyID=" & oldpropertyid)) Then
             'Property is not queued
             'Set the approval status to approved
-            sqlupdatedeal = "UPDATE tblDeal SET ApprovalStatus=" & ApprovalStatus.Approved & " WHERE DealUC=" & dealuc
+            sqlupdatedeal = "UPDATE tblDeal SET ApprovalStatus=" & eApprovalStatus.eApp & " WHERE DealUC=" & dealuc
             ' An approved property ends up Approved whatever its history holds. queuecase False
             ' stops Loop 2 from overwriting that status.
             ExecuteSQLNet(sqlupdatedeal)
@@ -94,32 +94,32 @@ Partial Public Class SRVB6DataImport
                 ExecuteSQLNet(sqlupdatedeal)
             Else
                 'Does not exist any approval history
-                sqlupdatedeal = "UPDATE tblDeal SET ApprovalStatus=" & ApprovalStatus.Notified & " WHERE DealUC=" & dealuc
-                ' A queued deal with no history at all is marked Notified.
+                sqlupdatedeal = "UPDATE tblDeal SET ApprovalStatus=" & eApprovalStatus.eSub & " WHERE DealUC=" & dealuc
+                ' A queued deal with no history at all is marked eSub.
                 ExecuteSQLNet(sqlupdatedeal)
             End If
         End If
     End Sub
     ''' <summary>
-    ''' Maps the old approval codes to ApprovalStatus. For example, 4 becomes Adjusted and 3 becomes
-    ''' Approved. Codes 1 and 5, and any other value including 0, become Notified.
+    ''' Maps the old approval codes to eApprovalStatus. For example, 4 becomes eRej and 3 becomes
+    ''' eApp. Codes 1 and 5, and any other value including 0, become eSub.
     ''' </summary>
     Private Function GetNewApprovalStatus(ByVal oldstatus As Long) As Long
         Select Case oldstatus
             Case 1, 5
                 'Case where you don't know the answer
-                Return ApprovalStatus.Notified
+                Return eApprovalStatus.eSub
             Case 2
-                Return ApprovalStatus.Accepted
+                Return eApprovalStatus.eSentBack
             Case 3
                 'Case when status is approved
-                Return ApprovalStatus.Approved
+                Return eApprovalStatus.eApp
             Case 4
                 'Case when is in queue and adjusted bid
-                Return ApprovalStatus.Adjusted
+                Return eApprovalStatus.eRej
             Case Else
                 'Case where you don't know the answer
-                Return ApprovalStatus.Notified
+                Return eApprovalStatus.eSub
         End Select
     End Function
     '##################### Approval History Functions - END ##############################

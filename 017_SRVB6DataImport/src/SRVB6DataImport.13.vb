@@ -489,7 +489,7 @@ Partial Public Class SRVB6DataImport
             ' The stored type key is compared as text, so each enum member is converted to its
             ' numeric string before matching.
             Select Case caf.CustomAttributeFieldDataTypeUC_FK
-                Case CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eYesNo, String)
+                Case CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eBoolean, String)
                     lvalue = LCase(value)
                     Select Case lvalue
                         ' Yes/No text is normalised to "True", "False" or "NA" after lower-casing.
@@ -511,10 +511,10 @@ Partial Public Class SRVB6DataImport
                     Else
                         addinterruptedthisloop = True
                     End If
-                Case CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eNumericDecimal, String), _
-                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eNumericFloat, String), _
-                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eNumericInteger, String), _
-                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eNumericCurrency, String)
+                Case CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal, String), _
+                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.ePercent, String), _
+                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eInteger, String), _
+                        CType(ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eCurrency, String)
                     If IsNumeric(value) Then
                         ca.CustomAttributeFieldValue = value
                     Else

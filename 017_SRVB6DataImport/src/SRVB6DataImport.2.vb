@@ -88,7 +88,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Status") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Contact' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Contact' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -102,8 +102,8 @@ Partial Public Class SRVB6DataImport
                 ' Text values pass through Apostrophe before going into the SQL string; the order
                 ' value is numeric and is joined in directly.
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'Contact'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'Contact'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 ' Each statement is set, then InitializeCommand, then executed. The same
                 ' SRDBAccess carries both the lookup query and the insert, so InitializeCommand
@@ -265,7 +265,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Description") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Quote' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Quote' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -274,8 +274,8 @@ Partial Public Class SRVB6DataImport
                 'does not exist yet, so get unique code, and insert
                 UniqueCode = SRDBAccess.GetNextUniqueCode("tblStatus", "StatusOrder", "StatusType='Quote'", 0, False)
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'Quote'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'Quote'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()
             Else
@@ -324,7 +324,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Description") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='FinancingDeal' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='FinancingDeal' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -333,8 +333,8 @@ Partial Public Class SRVB6DataImport
                 'does not exist yet, so get unique code, and insert
                 UniqueCode = SRDBAccess.GetNextUniqueCode("tblStatus", "StatusOrder", "StatusType='FinancingDeal'", 0, False)
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'FinancingDeal'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'FinancingDeal'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()
             Else
@@ -360,7 +360,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Description") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='BrokerageDeal' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='BrokerageDeal' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -369,8 +369,8 @@ Partial Public Class SRVB6DataImport
                 'does not exist yet, so get unique code, and insert
                 UniqueCode = SRDBAccess.GetNextUniqueCode("tblStatus", "StatusOrder", "StatusType='BrokerageDeal'", 0, False)
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'BrokerageDeal'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'BrokerageDeal'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()
             Else
@@ -396,7 +396,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Description") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='LeasingDeal' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='LeasingDeal' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -405,8 +405,8 @@ Partial Public Class SRVB6DataImport
                 'does not exist yet, so get unique code, and insert
                 UniqueCode = SRDBAccess.GetNextUniqueCode("tblStatus", "StatusOrder", "StatusType='LeasingDeal'", 0, False)
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'LeasingDeal'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'LeasingDeal'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()
             Else
@@ -450,7 +450,7 @@ Partial Public Class SRVB6DataImport
             CurrentStatusDescriptionString = Left(dt.Rows(i)("Status") & "", 25)
 
             'if not a recurrnce, save
-            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Lead' AND StatusCode='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "'"
+            SRDBAccess.SQL = "SELECT * FROM tblStatus WHERE StatusType='Lead' AND StatusCode='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -459,8 +459,8 @@ Partial Public Class SRVB6DataImport
                 'does not exist yet, so get unique code, and insert
                 UniqueCode = SRDBAccess.GetNextUniqueCode("tblStatus", "StatusOrder", "StatusType='Lead'", 0, False)
                 SRDBAccess.SQL = "INSERT INTO tblStatus(StatusCode, StatusDescription, StatusType, StatusOrder) VALUES('" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusCodeString) & "', '" & _
-                    FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', 'Lead'," & UniqueCode & ")"
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusCodeString) & "', '" & _
+                    FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', 'Lead'," & UniqueCode & ")"
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()
             Else
@@ -488,7 +488,7 @@ Partial Public Class SRVB6DataImport
 
             'if not a recurrnce, save
             SRDBAccess.SQL = "SELECT * FROM tblLeadResponseStatus " & _
-                "WHERE LeadResponseStatus='" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "'"
+                "WHERE LeadResponseStatus='" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "'"
             SRDBAccess.InitializeCommand()
 
             CodeExistsTable = SRDBAccess.GetDataTable()
@@ -501,9 +501,9 @@ Partial Public Class SRVB6DataImport
                 ' ShowForReturn 1; false or empty gives 1 and 0.
                 SRDBAccess.SQL = "INSERT INTO tblLeadResponseStatus(LeadResponseStatusUC, LeadResponseStatus, " & _
                     "LeadResponseStatusShowForFollowup, LeadResponseStatusShowForReturn) " & _
-                    "VALUES(" & UniqueCode & ", '" & FenriLio.FenriLioFunctions.Apostrophe(CurrentStatusDescriptionString) & "', " & _
-                    IIf(FenriLio.FenriLioFunctions.GetBooleanFromString(dt.Rows(CInt(i))("ReturnOnResponse") & ""), "0", "1") & ", " & _
-                    IIf(FenriLio.FenriLioFunctions.GetBooleanFromString(dt.Rows(CInt(i))("ReturnOnResponse") & ""), "1", "0") & ")"
+                    "VALUES(" & UniqueCode & ", '" & FenriLio.Functions.SQLFormat.Apostrophe(CurrentStatusDescriptionString) & "', " & _
+                    IIf(FenriLio.Functions.DataFormat.GetBooleanFromString(dt.Rows(CInt(i))("ReturnOnResponse") & ""), "0", "1") & ", " & _
+                    IIf(FenriLio.Functions.DataFormat.GetBooleanFromString(dt.Rows(CInt(i))("ReturnOnResponse") & ""), "1", "0") & ")"
 
                 SRDBAccess.InitializeCommand()
                 SRDBAccess.ExecuteStoredProcedure()

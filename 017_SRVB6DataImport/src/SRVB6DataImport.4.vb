@@ -120,6 +120,87 @@ Partial Public Class SRVB6DataImport
   End Sub
 
   ''' <summary>
+  ''' Turns each old contact into an individual of the address book (or links it to the individual
+  ''' of the same name that is already there) and writes its address book code back into
+  ''' Contacts.SRNetID, which every later step reads.
+  ''' </summary>
+  Private Sub ImportContacts()
+    Dim bl As New SRBusinessLogic.SRBLAddressBook
+    Dim contact As ZallaLix.clsAddressBookIndividual
+    Dim location As ZallaLix.clsAddressBookLocation
+    Dim uc As String
+    Dim t As Integer
+
+    sql = "SELECT * FROM Contacts WHERE UniqueCode>0"
+    FillDataTable(sql)
+    totalcount = dt.Rows.Count
+    RaiseEvent BeginningImportSet(totalcount, "Importing Contacts (" & currentstepnumber & " of " & totalnumbersteps & ")")
+
+    For i = 0 To dt.Rows.Count - 1
+      If CancelProcess = True Then Exit Sub
+      count = i + 1
+      RaiseEvent ProcessingImportSet(count, totalcount, "Importing Contact " & count & " of " & totalcount)
+
+      sql = "SELECT ABookUniqueCode FROM tblAddressBook" & _
+      " WHERE Coalesce(AbookSalutation, '')='" & Apostrophe(dt.Rows(i).Item("Salutation") & "") & _
+      "' AND Coalesce(AbookFirstName, '')='" & Apostrophe(dt.Rows(i).Item("FName") & "") & _
+      "' AND Coalesce(AbookLastName, '')='" & Apostrophe(dt.Rows(i).Item("LName") & "") & _
+      "' AND Coalesce(AbookCompanyName, '')='" & Apostrophe(dt.Rows(i).Item("CompanyName") & "") & _
+      "' AND Coalesce(AbookCorpTitle, '')='" & Apostrophe(dt.Rows(i).Item("Title") & "") & _
+      "' AND ABookEntityTypeUC_FK=" & eABookEntityTypes.eIndividual
+      uc = SqlGetDuplicateUCMSDE(sql)
+
+      If uc = "" Then
+        contact = New ZallaLix.clsAddressBookIndividual
+        contact.Salutation = dt.Rows(i).Item("Salutation") & ""
+        contact.FirstName = dt.Rows(i).Item("FName") & ""
+        contact.LastName = dt.Rows(i).Item("LName") & ""
+        contact.CompanyName = dt.Rows(i).Item("CompanyName") & ""
+        contact.CorpTitle = dt.Rows(i).Item("Title") & ""
+        contact.Notes = dt.Rows(i).Item("Notes") & ""
+
+        If Not (dt.Rows(i).Item("Address") & "" = "" And dt.Rows(i).Item("City") & "" = "" And dt.Rows(i).Item("State") & "" = "" And dt.Rows(i).Item("Zip") & "" = "") Then
+          location = New ZallaLix.clsAddressBookLocation
+          location.LocationTypeUC_FK = "Business"
+          location.Address1 = dt.Rows(i).Item("Address") & ""
+          location.Address2 = dt.Rows(i).Item("Address2") & ""
+          location.City = dt.Rows(i).Item("City") & ""
+          location.State = dt.Rows(i).Item("State") & ""
+          location.ZipCode = dt.Rows(i).Item("Zip") & ""
+          location.DefaultAddress = True
+          location.ChangedFlag = True
+          contact.AddLocation(location)
+        End If
+
+        ' Tel1 to Tel5 as for leads: MainNumber is the zero-based slot of the main number.
+        For t = 1 To 5
+          If dt.Rows(i).Item("Tel" & t) & "" <> "" Then
+            AddTelToContact(contact, dt.Rows(i).Item("Tel" & t & "Type") & "", dt.Rows(i).Item("Tel" & t) & "", dt.Rows(i).Item("Tel" & t & "Ext") & "", dt.Rows(i).Item("MainNumber") & "" = CStr(t - 1) Or contact.MainPhoneField = "")
+          End If
+        Next t
+
+        contact.EMail1 = dt.Rows(i).Item("Email") & ""
+        contact.URL = dt.Rows(i).Item("WebAddress") & ""
+        contact.StatusUC_FK = 22
+
+        SetFileAsName(contact)
+
+        bl.SaveContactInfo(spec.UserLogin, contact)
+        uc = contact.UniqueCode
+        contact.Dispose()
+      End If
+
+      sql = "UPDATE Contacts SET SRNetID=" & uc & " WHERE UniqueCode=" & dt.Rows(i).Item("UniqueCode")
+      ExecuteSQL(sql)
+    Next
+
+    bl = Nothing
+    contact = Nothing
+    DisposeObjects()
+    RaiseEvent FinishedImportSet()
+  End Sub
+
+  ''' <summary>
   ''' Sets each migrated contact's RelatedContacts to a comma list of the related contacts'
   ''' SRNetIDs. It relies on SRNetID already being stored in the old Contacts table.
   ''' </summary>

@@ -54,7 +54,7 @@ Partial Public Class SRVB6DataImport
             "' AND Coalesce(AbookLastName, '')='" & Apostrophe(dt.Rows(i).Item("LName") & "") & _
             "' AND Coalesce(AbookCompanyName, '')='" & Apostrophe(dt.Rows(i).Item("CompanyName") & "") & _
             "' AND Coalesce(AbookCorpTitle, '')='" & Apostrophe(dt.Rows(i).Item("Title") & "") & _
-            "' AND ABookEntityTypeUC_FK=" & eAddressBookEntityType.eIndividual
+            "' AND ABookEntityTypeUC_FK=" & eABookEntityTypes.eIndividual
 
             ' An empty result means no individual matched on all five name fields. Any match
             ' skips contact, lead and log creation, and the row is only linked to that
@@ -115,7 +115,7 @@ Partial Public Class SRVB6DataImport
                 ' the two below drops it.
                 fieldnames = "SSN"
                 fieldtitles = "Social Security #"
-                fieldtypes = eAttributeDataTypes.Text
+                fieldtypes = ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eText
 
                 If spec.extrafieldsetting = eExtraFieldSetting.eAddAsCustomFields Then
                     DoCustomAttributesOnFields(newcontact.CustomAttributeCollection, dt.Rows(i), fieldnames, fieldtitles, fieldtypes)

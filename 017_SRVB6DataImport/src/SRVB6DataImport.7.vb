@@ -75,7 +75,7 @@ Partial Public Class SRVB6DataImport
             If PropertyClassificationIsUnit(Val(.PropertyClassificationUC_FK)) Then
                 .PropertyTypeUC_FK = ePropertyTypes.eUnit
             Else
-                .PropertyTypeUC_FK = ePropertyTypes.ePortfolio
+                .PropertyTypeUC_FK = ePropertyTypes.eGroup
             End If
 
 
@@ -143,9 +143,9 @@ Partial Public Class SRVB6DataImport
                     Deal.DealName = .PropertyFileAsName & "-" & "Brokerage 1"
                     .DealBrokerageCollection.Add(Deal)
 
-                    DealBrokerage.DealBrokerageDealCreatorUC_FK = eDealStartSource.eDeal
+                    DealBrokerage.DealBrokerageDealCreatorUC_FK = eDealCreators.eBrokerageDealBroker
 
-                    DealBrokerage.DealBrokerageDirectOrBrokerage = eBorDApprovalScreen.eBrokerage
+                    DealBrokerage.DealBrokerageDirectOrBrokerage = eDirectBrokerage.eDirectAndOrBrokerage
 
                     DealBrokerage.DealBrokerageStatusUC_FK = GetUC(eLogicalLookupTables.etblBrokerageDealStatus, dr("Status") & "")
                     DealBrokerage.DealBrokerage1031 = GetBooleanFromString(dr("TenThirtyOne") & "")
@@ -194,7 +194,7 @@ Partial Public Class SRVB6DataImport
                     Deal.DealName = .PropertyFileAsName & "-" & "Financing 1"
                     .DealFinancingCollection.Add(Deal)
 
-                    DealFinancing.DealFinancingDealCreatorUC_FK = eDealStartSource.eFinancing
+                    DealFinancing.DealFinancingDealCreatorUC_FK = eDealCreators.eFinancingDealBroker
 
                     DealFinancing.DealFinancingStatusUC_FK = GetUC(eLogicalLookupTables.etblFinancingDealStatus, dr("Status") & "")
 
@@ -252,9 +252,9 @@ Partial Public Class SRVB6DataImport
                     Deal = DealLeasing
                     Deal.DealName = .PropertyFileAsName & "-" & "Leasing 1"
                     .DealLeasingCollection.Add(Deal)
-                    DealLeasing.DealLeasingDealCreatorUC_FK = eDealStartSource.eLeasing
+                    DealLeasing.DealLeasingDealCreatorUC_FK = eDealCreators.eLeasingDealBroker
 
-                    DealLeasing.DealLeasingDirectOrBrokerage = eBorDApprovalScreen.eLead
+                    DealLeasing.DealLeasingDirectOrBrokerage = eDirectBrokerage.eDirectAndOrBrokerage
 
                     DealLeasing.DealLeasingStatusUC_FK = GetUC(eLogicalLookupTables.etblLeasingDealStatus, dr("Status") & "")
 
@@ -271,9 +271,9 @@ Partial Public Class SRVB6DataImport
                     DealLeasing.MarkToSave = True
                     .DealLeasingCollection.Add(Deal)
 
-                    DealLeasing.DealLeasingDealCreatorUC_FK = eDealStartSource.eLeasing
+                    DealLeasing.DealLeasingDealCreatorUC_FK = eDealCreators.eLeasingDealBroker
 
-                    DealLeasing.DealLeasingDirectOrBrokerage = eBorDApprovalScreen.eLead
+                    DealLeasing.DealLeasingDirectOrBrokerage = eDirectBrokerage.eDirectAndOrBrokerage
 
                     DealLeasing.DealLeasingStatusUC_FK = GetUC(eLogicalLookupTables.etblLeasingDealStatus, dr("Status") & "")
 
@@ -286,7 +286,7 @@ Partial Public Class SRVB6DataImport
 
             ' Every imported deal is marked approved and takes the property's private and deleted
             ' flags.
-            Deal.ApprovalStatus = eApprovalStatusTypes.eApproved
+            Deal.ApprovalStatus = eApprovalStatus.eApp
             Deal.IsPrivate = .PropertyPrivate
             Deal.Deleted = .PropertyDeleted
 
@@ -624,19 +624,19 @@ Partial Public Class SRVB6DataImport
 
             ' Concatenating an enum with & puts in its numeric value, not its name, so this list
             ' is a comma-separated string of type codes.
-            fieldtypes = ePropertyCustomAttributeFieldType.eTextString & "," & _
-            ePropertyCustomAttributeFieldType.eTextString & "," & _
-            ePropertyCustomAttributeFieldType.eTextString & "," & _
-            ePropertyCustomAttributeFieldType.eDate & "," & _
-            ePropertyCustomAttributeFieldType.eCurrency & "," & _
-            ePropertyCustomAttributeFieldType.ePercentage & "," & _
-            ePropertyCustomAttributeFieldType.eNumber & "," & _
-            ePropertyCustomAttributeFieldType.eNumber & "," & _
-            ePropertyCustomAttributeFieldType.eNumber & "," & _
-            ePropertyCustomAttributeFieldType.eTextString & "," & _
-            ePropertyCustomAttributeFieldType.eNumber & "," & _
-            ePropertyCustomAttributeFieldType.eCurrency & "," & _
-            ePropertyCustomAttributeFieldType.eNumber
+            fieldtypes = ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eText & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eText & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eText & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDate & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eCurrency & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.ePercent & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eText & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eCurrency & "," & _
+            ZallaLix.SYSATRACustomAttributeField.eCustomFieldDataTypes.eDecimal
 
             ' The extra fields become custom attributes or are appended to PropertyComments,
             ' depending on the import setting. Any other setting drops them. fieldnames,
