@@ -295,7 +295,7 @@ namespace Janus.Windows.TimeLine.Internal
 				if (newNode != null)
 					groupMatch =
 						!(Utilities.CompareByInterval(
-							node.Record.a(group),
+							node.Record.CachedFieldValues[group.Index],
 							newNode.Item,
 							null,
 							group.GroupInterval) == 0);
@@ -316,7 +316,7 @@ namespace Janus.Windows.TimeLine.Internal
 						expanded = this.parentNode.Tree.GroupMode == GroupMode.Expanded;
 					}
 
-					newNode = new RowNode(this.parentNode, RowType.Group, node.Record.a(group), expanded);
+					newNode = new RowNode(this.parentNode, RowType.Group, node.Record.CachedFieldValues[group.Index], expanded);
 					newList.Add(newNode);
 					childList = newNode.Children;
 				}
