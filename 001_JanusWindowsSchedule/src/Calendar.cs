@@ -981,16 +981,16 @@ namespace Janus.Windows.Schedule
             if (this.setCheckOffice2003 && this.borderStyle != Janus.Windows.Schedule.BorderStyle.None)
             {
                 if(this.office2003 == null)
-                    this.office2003 = new CalendarOffice2003(null, null, this.HeadersFormatStyle.ForeColor);
+                    this.office2003 = new JNSAU(null, null, this.HeadersFormatStyle.ForeColor);
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
-                    penBackQuilt = new Pen(this.office2003.BorderColor);
+                    penBackQuilt = new Pen(this.office2003.n);
                     rc = JNSAD.a(graphics,penBackQuilt,rc);
                     penBackQuilt.Dispose();
                     penBackQuilt = null;
                     return;
                 }
-                rc = JNSAD.FillRectangle(graphics, this.office2003.GetBrush(), rc);
+                rc = JNSAD.FillRectangle(graphics, this.office2003.FillBrush(), rc);
                 return;
             }
 
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.Schedule
 				graphics.FillRectangle(this.bBackground, e.ClipRectangle);
 				
 				if(this.setCheckOffice2003 && this.office2003 == null)
-					this.office2003 = new CalendarOffice2003(null, null, this.HeadersFormatStyle.ForeColor);
+					this.office2003 = new JNSAU(null, null, this.HeadersFormatStyle.ForeColor);
 
 				if (this.BackgroundImage != null)
 				{
@@ -1248,7 +1248,7 @@ namespace Janus.Windows.Schedule
 								if (this.setCheckOffice2003)
 								{
 									// The brush.
-									Brush brushBack = new SolidBrush(this.office2003.HeaderBackColor);
+									Brush brushBack = new SolidBrush(this.office2003.j);
 									
 									// The rectangle.
 									Rectangle rcRect = currentMonth.HeaderBounds;
@@ -1280,7 +1280,7 @@ namespace Janus.Windows.Schedule
 							}
 							else if (this.setCheckOffice2003)
 							{
-								this.office2003.DrawHeader(graphics,currentMonth.HeaderBounds,null,currentMonth.Text,currentMonth.FlatMode,currentMonth.Index,null,false,null,null,false,Janus.Windows.Schedule.VisualStyle.Standard,BorderFlags.None);
+								this.office2003.a(graphics,currentMonth.HeaderBounds,null,currentMonth.Text,!currentMonth.FlatMode,false,null,true,null,null,false,Janus.Windows.Schedule.VisualStyle.Standard,BorderFlags.None);
 							}
 							else
 							{
@@ -1331,7 +1331,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.office2003 != null)
 			{
-				this.office2003.Release();
+				this.office2003.bbc();
 				this.office2003 = null;
 			}
 			if (this.bBackground != null)
@@ -1604,7 +1604,7 @@ namespace Janus.Windows.Schedule
 					// were unselected.
 					if (isSelected && this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003 && this.office2003 != null)
 					{
-						brushBack = new SolidBrush(this.office2003.SelectedBackColor);
+						brushBack = new SolidBrush(this.office2003.i);
 						brushText = GetDayColorBrush(day, daysStyle, selectedStyle, inactiveStyle, trailingStyle, false);
 					}
 					else
@@ -1681,7 +1681,7 @@ namespace Janus.Windows.Schedule
 				{
 					Pen pen2 = null;
 					if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003 && this.office2003 != null)
-						pen2 = new Pen(this.office2003.TodayColor);
+						pen2 = new Pen(this.office2003.m);
 					else
 						pen2 = new Pen(colorTodayRect);
 					graphics.DrawRectangle(pen2, rcToday.Left, rcToday.Top, rcToday.Width-1, rcToday.Height-1); 
@@ -1792,7 +1792,7 @@ namespace Janus.Windows.Schedule
 				if (bmpArrow != null)
 				{
                     bmpArrow.MakeTransparent(Color.Magenta);
-					this.office2003.DrawBitmap(graphics, bmpArrow, rect, color);
+					this.office2003.a(graphics, bmpArrow, rect, color);
 					return;
 				}
 			}
@@ -4405,7 +4405,7 @@ namespace Janus.Windows.Schedule
 		private Brush bBackground;
 		private Brush bBackgroundColor;
 		private Pen pen;
-		private CalendarOffice2003 office2003;
+		private JNSAU office2003;
 		private Font smallFont;
 		private System.Globalization.CalendarWeekRule weekRule = System.Globalization.CalendarWeekRule.FirstDay;
 		private bool weekNumbers = false;

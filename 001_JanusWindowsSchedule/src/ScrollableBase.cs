@@ -345,14 +345,14 @@ namespace Janus.Windows.Schedule
 			{
 				if ((this._visualStyleAreas.ControlBorderStyle == VisualStyle.Office2003) || this._visualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == VisualStyle.Office2003)
 				{
-					Pen shadow3DLight = new Pen(data.shadow3DLightPen);					
+					Pen shadow3DLight = new Pen(data.n);					
 					r = JNSAD.a(g, shadow3DLight, r);
 					shadow3DLight.Dispose();
 					shadow3DLight = null;
 				}
 				else
 				{						
-					r = JNSAD.a(g, data.FrozenPen, r);
+					r = JNSAD.a(g, data.e(), r);
 					JNSAD.a(g, SystemPens.ControlLightLight, r);
 				}
 			}
