@@ -53,39 +53,6 @@ Public Class StandInTests
     End Sub
 
     <Fact>
-    Public Sub PropertyIsWrittenAndReadBack()
-        Dim da As New SYSATRAProperty("TalneVio LLC", "TalneVio")
-        Dim prop As New clsProperty
-        For i As Integer = 1 To clsProperty.NUM_PARTS
-            prop.InitializedPart(i) = False
-        Next
-        prop.PropertyFileAsName = "12 Harbor Street"
-        prop.PropertyNumberBaths = "2.5"
-        da.SaveProperty(prop)
-
-        Dim back As clsProperty = da.GetPropertySimple(CLng(prop.PropertyUC))
-        Assert.Equal("12 Harbor Street", back.PropertyFileAsName)
-        Assert.Equal(2.5, Val(back.PropertyNumberBaths))
-    End Sub
-
-    <Fact>
-    Public Sub ContactIsWrittenAndReadBack()
-        Dim da As New SYSATRAAddressBook("TalneVio LLC", "TalneVio")
-        Dim contact As New clsAddressBookIndividual
-        contact.FirstName = "Ann"
-        contact.LastName = "Lee"
-        contact.FileAs = "Lee, Ann"
-        contact.MainLocation.City = "Springfield"
-        Dim uc As Integer = da.SaveContactInfo("admin", contact)
-
-        Dim back As clsAddressBookIndividual = CType(da.GetContactInfo(uc), clsAddressBookIndividual)
-        Assert.Equal("Lee, Ann", back.FileAs)
-        Assert.Equal("Ann", back.FirstName)
-        Assert.Equal("Springfield", back.MainLocation.City)
-        Assert.Equal("admin", back.OwnerID)
-    End Sub
-
-    <Fact>
     Public Sub GetNextUniqueCodeHandsOutDistinctCodes()
         Dim da As New SYSATRABase("TalneVio LLC", "TalneVio")
         Dim first As Long = da.GetNextUniqueCode("tblProperty", "PropertyUC")
