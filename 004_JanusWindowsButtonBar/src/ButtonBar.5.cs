@@ -1067,7 +1067,7 @@ namespace Janus.Windows.ButtonBar
 				if (flatBorderColor != value)
 				{
 					flatBorderColor = value;
-					it.i(value);
+					gradientBrush.SelectedColor = value;
 					if (secondaryHelper != null)
 					{
 						secondaryHelper.SetBorderColor(value);

@@ -152,13 +152,13 @@ namespace Janus.Windows.ButtonBar
 			set { 
 				if (groupAppearance != value) {
 					groupAppearance = value;
-					// bndInfo and gradientDrawInfo may not exist yet, so each one is updated only
+					// groupHeaderPainter and gradientBrush may not exist yet, so each one is updated only
 					// if present.
-					if (bndInfo != null) {
-						bndInfo.UpdateTheme(value);
+					if (groupHeaderPainter != null) {
+						groupHeaderPainter.UpdateTheme(value);
 					}
-					if (gradientDrawInfo != null) {
-						gradientDrawInfo.UpdateTheme(value);
+					if (gradientBrush != null) {
+						gradientBrush.UpdateTheme(value);
 					}
 					this.a(false);
 				}
@@ -193,12 +193,12 @@ namespace Janus.Windows.ButtonBar
 				if (borderStyle != value) {
 					borderStyle = value;
 					
-					if (bndInfo != null) {
-						bndInfo.UpdateTheme(value);
+					if (groupHeaderPainter != null) {
+						groupHeaderPainter.UpdateTheme(value);
 					}
 					
-					if (gradientDrawInfo != null) {
-						gradientDrawInfo.UpdateTheme(value);
+					if (gradientBrush != null) {
+						gradientBrush.UpdateTheme(value);
 					}
 					this.a(false);
 				}
@@ -354,10 +354,10 @@ namespace Janus.Windows.ButtonBar
 				if (orientation != value) {
 					orientation = value;
 					// Unlike the GroupAppearance and BorderStyle setters, this does not check
-					// bndInfo and gradientDrawInfo for null, so both must exist before Orientation
+					// groupHeaderPainter and gradientBrush for null, so both must exist before Orientation
 					// changes.
-					this.bndInfo.UpdateTheme(orientation);
-					this.gradientDrawInfo.UpdateTheme(orientation);
+					this.groupHeaderPainter.UpdateTheme(orientation);
+					this.gradientBrush.UpdateTheme(orientation);
 					this.a(true);
 				}
 			}
@@ -747,7 +747,7 @@ namespace Janus.Windows.ButtonBar
 					actualFmtStyle = fmtStyleHeader.Merge(fmtActiveStyle);
 				}
 			}
-			groupHeaderPainter.SetBackColor(actualFmtStyle.BackColor);
+			groupHeaderPainter.BackColor = actualFmtStyle.BackColor;
 			BorderFlags borderFlags = BorderFlags.None;
 
 			// && binds tighter than ||, so this reads (!bChecked && PopUp) || Flat || Office2003.
@@ -900,7 +900,7 @@ namespace Janus.Windows.ButtonBar
 						internalImageList.Images[2], internalImageList.Images[3]);
 				}
 
-				scrollHelper.DrawVSGroup(g, rect, rcText, brRTmp, f,
+				scrollHelper.DrawButton(g, rect, rcText, brRTmp, f,
 					group.Text, bChecked, paintWhite, 
 					groupImg, group.Icon ,bEnabled, alignStringFormat,
 					actualFmtStyle.ForeBrush, rotation, drawText,
@@ -1042,7 +1042,7 @@ namespace Janus.Windows.ButtonBar
 				
 				// The gradient uses the workArea field, not the parameter, so it always spans the
 				// whole work area and partial repaints continue the same gradient.
-				Brush gradientColorBrush = scrollHelper.GetMyGradientColorBrush(this.workArea, vsStyleBackground, rot);
+				Brush gradientColorBrush = scrollHelper.CreateBackgroundBrush(this.workArea, vsStyleBackground, rot);
 				if (gradientColorBrush != null) {
 					g.FillRectangle(gradientColorBrush, r);
 					gradientColorBrush.Dispose();

@@ -772,7 +772,7 @@ namespace Janus.Windows.ButtonBar
 				// The brush spans the whole client area while only clipRectangle is filled, so a
 				// partial repaint lines up with the rest of the gradient. An angle of 90 turns it
 				// for horizontal orientation.
-				System.Drawing.Brush backgroundBrush = scrollHelper.a(base.ClientRectangle, vs, Angle);
+				System.Drawing.Brush backgroundBrush = scrollHelper.CreateBackgroundBrush(base.ClientRectangle, vs, Angle);
 				if (backgroundBrush != null)
 				{
 					grfx.FillRectangle(backgroundBrush, clipRectangle);
@@ -801,7 +801,7 @@ namespace Janus.Windows.ButtonBar
 			// the client area again before the final border pass.
 			workArea = rec;
 
-			newBorderStyle borderStyle = newBorderStyle.SunkenLight3D;
+			Janus.Windows.ButtonBar.BorderStyle borderStyle = Janus.Windows.ButtonBar.BorderStyle.Light3D;
 			if (this.IsThemed(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
 				if (scrollHelper == null)
@@ -814,19 +814,19 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (BorderStyleInternal == Janus.Windows.ButtonBar.BorderStyle.Standard)
 				{
-					borderStyle = newBorderStyle.Sunken;
+					borderStyle = Janus.Windows.ButtonBar.BorderStyle.Standard;
 				}
 				else if (BorderStyleInternal == Janus.Windows.ButtonBar.BorderStyle.Flat)
 				{
-					borderStyle = newBorderStyle.Flat;
+					borderStyle = Janus.Windows.ButtonBar.BorderStyle.Flat;
 				}
 
 				if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 				{
-					it.b(this.BackColor);
-					it.i(this.flatBorderColor);
+					gradientBrush.BackColor = this.BackColor;
+					gradientBrush.SelectedColor = this.flatBorderColor;
 
-					rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
+					rec = gradientBrush.DrawBorder(grfx, base.ClientRectangle, borderStyle);
 				}
 			}
 
@@ -862,22 +862,22 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
-					Pen linePen = new Pen(scrollHelper.k);
+					Pen linePen = new Pen(scrollHelper.office2003Border);
 					rec = JNSN.a(grfx, linePen, rec);
 					linePen.Dispose();
 					linePen = null;
 				}
 				else
 				{
-					rec = JNSN.a(grfx, scrollHelper.a(), rec);
+					rec = JNSN.a(grfx, scrollHelper.GetButtonBorderPen(), rec);
 				}
 			}
 			else if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
-				it.b(this.BackColor);
-				it.i(this.flatBorderColor);
+				gradientBrush.BackColor = this.BackColor;
+				gradientBrush.SelectedColor = this.flatBorderColor;
 
-				rec = it.a(grfx, this.it, base.ClientRectangle, borderStyle);
+				rec = gradientBrush.DrawBorder(grfx, base.ClientRectangle, borderStyle);
 			}
 
 			workArea = rec;
@@ -1143,23 +1143,23 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (aux2.BackColor.IsEmpty)
 				{
-					it.b(GroupsBackgroundFormatStyle.BackColor);
-					it.i(this.FlatBorderColor);
+					gradientBrush.BackColor = GroupsBackgroundFormatStyle.BackColor;
+					gradientBrush.SelectedColor = this.FlatBorderColor;
 				}
 				else
 				{
-					it.b(aux2.BackColor);
-					it.i(System.Drawing.SystemColors.Highlight);
+					gradientBrush.BackColor = aux2.BackColor;
+					gradientBrush.SelectedColor = System.Drawing.SystemColors.Highlight;
 				}
 				// If the colour is still empty after the choice above, for example because
 				// GroupsBackgroundFormatStyle has no BackColor, the control's BackColor is used
 				// instead.
-				if (it.a().IsEmpty)
+				if (gradientBrush.BackColor.IsEmpty)
 				{
-					it.b(this.BackColor);
-					it.i(this.FlatBorderColor);
+					gradientBrush.BackColor = this.BackColor;
+					gradientBrush.SelectedColor = this.FlatBorderColor;
 				}
-				it.a(grfx, imageRectangle, itemFocused, hasUser32, groupAppearance, aux2);
+				gradientBrush.Draw(grfx, imageRectangle, itemFocused, hasUser32, groupAppearance, aux2);
 			}
 			else
 			{
@@ -1169,7 +1169,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						if (scrollHelper == null)
 							scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1], internalImageList.Images[2], internalImageList.Images[3]);
-						scrollHelper.a(grfx, imageRectangle, itemFocused, itemSelected);
+						scrollHelper.DrawHighlight(grfx, imageRectangle, itemFocused, itemSelected);
 					}
 				}
 				else

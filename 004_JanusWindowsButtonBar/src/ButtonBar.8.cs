@@ -171,19 +171,19 @@ namespace Janus.Windows.ButtonBar
                 {
                     // The brush is built once, on first use, from the first four small images and
                     // reused afterwards, so smallButtons must hold at least four images by then.
-                    if (this.office2003Brush == null)
+                    if (this.scrollHelper == null)
                     {
-                        this.office2003Brush = new Office2003Brush(this.smallButtons.Images[0],
-                            this.smallButtons.Images[1],
-                            this.smallButtons.Images[2],
-                            this.smallButtons.Images[3]);
+                        this.scrollHelper = new ThemePainter(this.internalImageList.Images[0],
+                            this.internalImageList.Images[1],
+                            this.internalImageList.Images[2],
+                            this.internalImageList.Images[3]);
                     }
-                    this.office2003Brush.Draw(graphics, rectItem, drawHot, drawSelected);
+                    this.scrollHelper.DrawHighlight(graphics, rectItem, drawHot, drawSelected);
                 }
             }
             else
             {
-                XPBrush.Draw(graphics, rectItem, drawHot, drawSelected1,
+                gradientBrush.Draw(graphics, rectItem, drawHot, drawSelected1,
                     imageEnabled, this.startGradient);
             }
 

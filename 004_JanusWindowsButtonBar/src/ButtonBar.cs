@@ -211,6 +211,19 @@ namespace Janus.Windows.ButtonBar
 		private Color headerBackColor = SystemColors.ControlDark;
 		private bool selectIndexOnMouseMove;
 
+		// What the bar paints without a theme with: group headers, and item buttons together
+		// with the control border.
+		private ButtonPainter groupHeaderPainter = new ButtonPainter();
+		private ButtonPainter gradientBrush = new ButtonPainter();
+
+		// The cached brushes and colour of DrawString, the theme switch and the default blend.
+		private Brush tempBrushDark;
+		private Brush tempBrushBright;
+		private Color drawStringColor = Color.Empty;
+		private bool enableThemes = true;
+		private float defaultBlend;
+		private bool isSelectingGroup;
+
 		// The keys under which the events keep their handlers in Events.
 		private static readonly object SelectingGroupEvent = new object();
 		private static readonly object GroupSelectedEvent = new object();
