@@ -1222,7 +1222,7 @@ namespace Janus.Windows.Schedule
 				}
 				
 				if(this.WatermarkImage.Image != null)
-					this.m_WatermarkImage.Draw(graphics, this.controlRec);
+					this.m_WatermarkImage.DrawWatermark(graphics, this.controlRec);
 
 				if (numCol == 0 || numRow == 0)
 				{
@@ -2040,7 +2040,7 @@ namespace Janus.Windows.Schedule
 
 		private void DrawHeaderBackground(Graphics graphics, Rectangle rc, ScheduleFormatStyle formatStyle, bool flat)
 		{
-			this.headerBackgroundView.Paint(graphics,rc,flat,false,this.headerAppearance,this.headersFormatStyle.BackColor,formatStyle.GetBackgroundBrush(rc));
+			this.headerBackgroundView.PaintButton(graphics,rc,flat,false,this.headerAppearance,this.headersFormatStyle.BackColor,formatStyle.GetBackgroundBrush(rc));
 		}
 
 		private void DrawMonthHeader(Graphics g, CalendarMonth month, Rectangle rc, ScheduleFormatStyle fsUsed)

@@ -251,7 +251,7 @@ namespace Janus.Windows.Schedule
             // The watermark is drawn after the image, so it appears on top.
             if(this.WatermarkImage.Image != null)
             {
-            	this.watermarkImage.Draw(g,clipRectangle);
+            	this.watermarkImage.DrawWatermark(g,clipRectangle);
             }
         }
 
