@@ -140,7 +140,7 @@ namespace Janus.Windows.Schedule
             {
                 // Only null or a layout already parented to this schedule is accepted. A non-null
                 // layout must also hold data.
-                if(value != null && value.Parent != this) throw new InvalidOperationException("Cannot set the CurrentLayout to a layout which is not a child of the schedule.");
+                if(value != null && value.Owner != this) throw new InvalidOperationException("Cannot set the CurrentLayout to a layout which is not a child of the schedule.");
                 if(value != null && !value.HasData)
                     throw new InvalidOperationException("The Layout being assigned has no data. This may cause unexpected results, because layout persistence settings works differently " +
                         "on layouts and on the control itself; i.e. setting the LayoutPersistenceSettings on the control has no effect while loading a layout;" +
@@ -161,13 +161,13 @@ namespace Janus.Windows.Schedule
                     // new one is attached.
                     if(this.currentLayout != null)
                     {
-                        this.currentLayout.Parent = null;
+                        this.currentLayout.Owner = null;
                         this.currentLayout.isSecondary = false;
                     }
                     this.currentLayout = value;
                     if(this.currentLayout != null)
                     {
-                        this.currentLayout.Parent = this;
+                        this.currentLayout.Owner = this;
                     }
 					// While the control is loading, the layout is only attached and ApplyLayout is
 					// not run.
@@ -183,7 +183,7 @@ namespace Janus.Windows.Schedule
                 
             ScheduleLayout layoutToApply = null;
             if(this.currentLayout != null)
-                layoutToApply = this.currentLayout.GetProperLayout();
+                layoutToApply = this.currentLayout.GetFullLayout();
             // A missing layout, or one with an empty layout string, resets every setting to its
             // default and clears the data binding.
             if(layoutToApply == null || layoutToApply.LayoutString == string.Empty)
@@ -225,7 +225,7 @@ namespace Janus.Windows.Schedule
                     "It is recommended that you do not change the persistence settings on layouts and instead set the persistence settings on the control itself," +
                     " and then call SaveLayout and LoadLayout, which use the persistence settings set on the control itself.");            
 
-            layout = layout.GetProperLayout();
+            layout = layout.GetFullLayout();
             
             JanusLayoutReader layoutReader = JanusLayoutReader.FromLayout(layout);
 			Janus.Windows.Common.Layouts.PropertyValue schedulerPropertyValue = layoutReader[Schedule.DesignTimeStandardLayoutKey];
@@ -233,7 +233,7 @@ namespace Janus.Windows.Schedule
 			if (schedulerPropertyValue != null) 
 			{
 				// Reads with the resolved layout's own persistence settings, not the control's.
-				this.LoadLayoutReader(schedulerPropertyValue.GetLayoutReader(), layout.LayoutPersistenceSettings);
+				this.LoadLayoutReader(schedulerPropertyValue.GetLayoutReader(), layout.PersistenceMode);
 				// Unlike ApplyLayout, this rebinds to the control's own dataSource and dataMember,
 				// not the layout's.
 				this.SetDataBinding(this.dataSource, this.dataMember, true);
@@ -303,9 +303,9 @@ namespace Janus.Windows.Schedule
 					if (ShouldSerializeDesignTimeLayout())
 					{
 						ScheduleLayout root = new ScheduleLayout();
-						root.LayoutPersistenceSettings = PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates;
+						root.PersistenceMode = PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates;
 						JanusLayoutWriter schedulerLayoutWriter = new JanusLayoutWriter();
-						this.SaveToWriter(schedulerLayoutWriter, root.LayoutPersistenceSettings);
+						this.SaveToWriter(schedulerLayoutWriter, root.PersistenceMode);
 						JanusLayoutWriter.StoreInLayout(DesignTimeStandardLayoutKey, schedulerLayoutWriter, root);
 						root.DataMember = DataMember;
 						root.DataSource = DataSource;
@@ -325,7 +325,7 @@ namespace Janus.Windows.Schedule
             {
 				// Forces the persistence settings before loading. A null value reaches LoadLayout
 				// and raises ArgumentNullException.
-				if(value != null) value.LayoutPersistenceSettings = PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates;
+				if(value != null) value.PersistenceMode = PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates;
 				LoadLayout(value);
             }
         }
@@ -381,31 +381,31 @@ namespace Janus.Windows.Schedule
 				// Each kind of content forces serialization only when it exists and there is
 				// either no current layout or a current layout whose persistence settings lack the
 				// matching flag.
-				if (this.currentLayout == null || (this.currentLayout.LayoutPersistenceSettings & PersistenceMode.Fields) == PersistenceMode.None)
+				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.Fields) == PersistenceMode.None)
 					return true;
 			}
 			
 			if(this.formatConditions.Count > 0) 
 			{ 
-				if (this.currentLayout == null || (this.currentLayout.LayoutPersistenceSettings & PersistenceMode.FormatConditions) == PersistenceMode.None)
+				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.FormatConditions) == PersistenceMode.None)
 					return true;
 			}
 			
 			if(this.storedFilters.Count > 0) 				
 			{ 
-				if (this.currentLayout == null || (this.currentLayout.LayoutPersistenceSettings & PersistenceMode.StoredFilters) == PersistenceMode.None)
+				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.StoredFilters) == PersistenceMode.None)
 					return true;
 			}
 			
 			if(this.conditionalFilter != null) 				
 			{ 
-				if (this.currentLayout == null || (this.currentLayout.LayoutPersistenceSettings & PersistenceMode.FilterCondition) == PersistenceMode.None)
+				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.FilterCondition) == PersistenceMode.None)
 					return true;
 			}
 			
 			if(this.internalImageList != null && this.internalImageList.Images.Count > 0) 
 			{ 
-				if (this.currentLayout == null || (this.currentLayout.LayoutPersistenceSettings & PersistenceMode.InternalImageList) == PersistenceMode.None)
+				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.InternalImageList) == PersistenceMode.None)
 					return true;
 			}
 			// Time-setting exceptions and working-hour ranges have no persistence flag. They force
@@ -434,7 +434,7 @@ namespace Janus.Windows.Schedule
             // together with the current DataMember and DataSource.
             ScheduleLayout root = new ScheduleLayout();
             JanusLayoutWriter schedulerLayoutWriter = new JanusLayoutWriter();
-            this.SaveToWriter(schedulerLayoutWriter, root.LayoutPersistenceSettings);
+            this.SaveToWriter(schedulerLayoutWriter, root.PersistenceMode);
             JanusLayoutWriter.StoreInLayout(Schedule.DesignTimeStandardLayoutKey, schedulerLayoutWriter, root);
             root.DataMember = DataMember;
             root.DataSource = DataSource;

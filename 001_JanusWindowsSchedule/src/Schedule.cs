@@ -643,8 +643,7 @@ namespace Janus.Windows.Schedule
 				// applied layout is not applied twice. OnLayoutLoad is raised in either case.
 				if (currentLayout != null && currentLayout != appliedLayout)
 				{
-					currentLayout.IsActive = true;
-					currentLayout.Apply(this);
+					this.ApplyLayout();
 					this.UpdateAfterLayoutLoad();
 				}
 				this.OnLayoutLoad(EventArgs.Empty);

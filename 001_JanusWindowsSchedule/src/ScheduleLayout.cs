@@ -122,6 +122,21 @@ namespace Janus.Windows.Schedule
 			get {return _tag;}
 			set {_tag = value;}
 		}
+		// Set on a layout kept as a secondary copy while another one is applied.
+		internal bool isSecondary;
+
+		/// <summary>True when the layout holds stored settings.</summary>
+		internal bool HasData
+		{
+			get { return this._layoutString != null && this._layoutString.Length > 0; }
+		}
+
+		/// <summary>What the layout does not keep.</summary>
+		internal PersistenceMode GetExcludedPersistence()
+		{
+			return PersistenceMode.All & ~this._persistenceMode;
+		}
+
 		internal PersistenceMode PersistenceMode
 		{
 			get {return _persistenceMode;}
