@@ -268,14 +268,14 @@ namespace Janus.Windows.ButtonBar
 				if (this.upScroll) {
 					this.UpScroll();
 				} else if (this.downScroll) {
-					this.DownScroll();
+					this.Updationgroups();
 				}				
 			} else {			   
 				if ((onH) &&(this.group.Enabled))
 				{
 					this.timer.Start();
 					this.firstVisibleItem = null;
-					this.SelectItem(null);
+					this.SelectedItem = null;
 					// The group is fully initialized only on the first open, with a non-empty
 					// group area and no scroll under way. In every other case it is just made the
 					// selected group.
@@ -697,7 +697,7 @@ namespace Janus.Windows.ButtonBar
 
 		private void BodyGroup_Click(object sender, EventArgs e)
 		{
-			this.DownScroll();
+			this.Updationgroups();
 		}
 
 		/// <summary>
@@ -750,11 +750,11 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!horizontal) 
 					{
-						item.Top = item.Top + height;
+						item.BoundsY = item.BoundsY + height;
 					}
 					else 
 					{
-						item.Left = item.Left + width;
+						item.BoundsX = item.BoundsX + width;
 					}
 				}								
 				this.Invalidate(this.clientArea); 
@@ -810,11 +810,11 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!horizontal) 
 					{
-						item.Top = item.Top + deltaY;
+						item.BoundsY = item.BoundsY + deltaY;
 						if (!equal) 
 						{
 							rectangle = item.Boundaries;
-							item.TextTop = rectangle.Bottom + 2;
+							item.TextBoundsY = rectangle.Bottom + 2;
 						} 
 						else 
 						{
@@ -822,23 +822,23 @@ namespace Janus.Windows.ButtonBar
 							// The image sits 5 pixels below the item's top and the text 2 pixels
 							// below the image. This keeps image and text inside the shifted
 							// rectangle.
-							item.ImageTop = rectangle.Y + 5;
-							rectangle = item.ImageBounds;
-							item.TextTop = rectangle.Bottom + 2;
+							item.ImageBoundsY = rectangle.Y + 5;
+							rectangle = item.ImageBoundaries;
+							item.TextBoundsY = rectangle.Bottom + 2;
 						}
 					}
 					else 
 					{
-						item.Left = item.Left + deltaX;
+						item.BoundsX = item.BoundsX + deltaX;
 						if (!equal) 
 						{
-							item.TextLeft = item.TextLeft + deltaX;
+							item.TextBoundsX = item.TextBoundsX + deltaX;
 						} 
 						else 
 						{
-							item.ImageLeft = item.ImageLeft + deltaX;
+							item.ImageBoundsX = item.ImageBoundsX + deltaX;
 							rectangle = item.Boundaries;
-							item.TextLeft = rectangle.Left;
+							item.TextBoundsX = rectangle.Left;
 						}
 					}
 				}

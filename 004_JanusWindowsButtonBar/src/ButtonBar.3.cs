@@ -444,7 +444,7 @@ namespace Janus.Windows.ButtonBar
 							ft = f3.GetFont(this.Font);
 							currWidth += (int)g.MeasureString( tempItem.Text, ft, 0, sf1 ).Width + 3;
 						}
-						tempItem.buttonWidth = 0;
+						tempItem.TextBoundsW = 0;
 						wid = this.MeasureItemHeight( g, tempItem, f3 );
 						// When an item would cross clientArea.Bottom, the column closes and a new one
 						// starts one column width to the right. Every item in the closed column
@@ -455,7 +455,7 @@ namespace Janus.Windows.ButtonBar
 							currY = this.clientArea.Top;
 							foreach( ButtonBarItem iter in list1 )
 							{
-								iter.ButtonWidth = maxWidth1;
+								iter.TextBoundsW = maxWidth1;
 							}
 							maxWidth1 = currWidth;
 							list1.Clear();
@@ -475,7 +475,7 @@ namespace Janus.Windows.ButtonBar
 
 				foreach( ButtonBarItem iter in list1 )
 				{
-					iter.ButtonWidth = maxWidth1;
+					iter.TextBoundsW = maxWidth1;
 				}
 
 				list1.Clear();
@@ -499,7 +499,7 @@ namespace Janus.Windows.ButtonBar
 								currWidth += (int)g.MeasureString( item1.Text, ft2, 0, sf1 ).Width + 3;
 							}
 							if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
-							item1.buttonWidth = 0;
+							item1.TextBoundsW = 0;
 							wid = this.MeasureItemHeight( g, item1, f3 );
 							currY = currY - wid;
 							item1.Boundaries = new Rectangle( maxX, currY, currWidth, wid );
@@ -512,7 +512,7 @@ namespace Janus.Windows.ButtonBar
                                 maxX1 = currY - this.clientArea.Top;
                                 foreach (ButtonBarItem iter in list1)
                                 {
-                                    iter.ButtonWidth = maxWidth1;
+                                    iter.TextBoundsW = maxWidth1;
                                     // A closed column is moved left by its own width and up by its
                                     // unused top space, so it starts at clientArea.Top. Columns before firstVisibleItem
                                     // therefore pile up leftward from clientArea.Left.
@@ -534,7 +534,7 @@ namespace Janus.Windows.ButtonBar
 				currY1 = currY - this.clientArea.Top;
 				foreach( ButtonBarItem iter in list1 )
 				{
-					iter.ButtonWidth = maxWidth1;
+					iter.TextBoundsW = maxWidth1;
 					iter.BoundsX = iter.BoundsX - maxWidth1;
 					iter.BoundsY = iter.BoundsY - Math.Abs(currY1);
 				}
@@ -813,7 +813,7 @@ namespace Janus.Windows.ButtonBar
 								ft1 = f3.GetFont(this.Font);
 								fnt1 = fnt1 + (int)g.MeasureString(number.Text, ft1, 0, sf1 ).Width + 3;
 							}
-							number.buttonWidth = fnt1;
+							number.TextBoundsW = fnt1;
 							hei = this.MeasureItemHeight( g, number, f4 );
 
 							number.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei );
@@ -844,7 +844,7 @@ namespace Janus.Windows.ButtonBar
 									ft1 = f4.GetFont(this.Font);
 									maxWidth = maxWidth + (int)g.MeasureString( size.Text, ft1, 0, sf1 ).Width + 3;
 								}
-								size.buttonWidth = maxWidth;
+								size.TextBoundsW = maxWidth;
 								int hei2 = this.MeasureItemHeight( g, size, f4 );
 								maxX = maxX - hei2;
 								size.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );

@@ -152,7 +152,7 @@ namespace Janus.Windows.ButtonBar
                 bounds.Height = bounds.Height - buttonSize;
                 bounds.Y += buttonSize;
 
-                activeGroup.a(bounds);
+                activeGroup.SetHeaderBounds(bounds);
 
                 primaryHelper.Location = new Point(activeGroup.Bounds.Left, workArea.Top);
                 primaryHelper.Size = new Size(buttonSize, buttonSize);
@@ -183,7 +183,7 @@ namespace Janus.Windows.ButtonBar
                     bounds.Y += buttonSize;
                     bounds.Height = bounds.Height - buttonSize;
 
-                    nextGroup.a(bounds);
+                    nextGroup.SetHeaderBounds(bounds);
 
                     secondaryHelper.Location = new Point(nextGroup.Bounds.Left, workArea.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
@@ -577,7 +577,7 @@ namespace Janus.Windows.ButtonBar
 
                     bounds.Width = bounds.Width - buttonSize;
 
-                    activeGroup.a(bounds);
+                    activeGroup.SetHeaderBounds(bounds);
 
                     primaryHelper.Location = new Point(activeGroup.Bounds.Right, activeGroup.Bounds.Top);
                     primaryHelper.Size = new Size(buttonSize, buttonSize);
@@ -606,7 +606,7 @@ namespace Janus.Windows.ButtonBar
                         buttonSize = bounds.Height;
                         bounds.Width = bounds.Width - buttonSize;
 
-                        nextGroup.a(bounds);
+                        nextGroup.SetHeaderBounds(bounds);
 
                         secondaryHelper.Location = new Point(nextGroup.Bounds.Right, clientArea.Bottom);
                         secondaryHelper.Size = new Size(buttonSize, buttonSize);

@@ -781,7 +781,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// The call a() can hand back its receiver. An intermediate style is finished with d()
 			// only when it is not the style being returned.
-			ButtonBarFormatStyle defaultStyle = E();
+			ButtonBarFormatStyle defaultStyle = CreateDefaultFormatStyle();
 			ButtonBarFormatStyle controlStyle = defaultStyle.Merge(groupsFormatStyle);
 			ButtonBarFormatStyle groupStyle = controlStyle.Merge(group.FormatStyle);
 			if (!Object.ReferenceEquals(controlStyle, groupStyle))
@@ -800,10 +800,10 @@ namespace Janus.Windows.ButtonBar
 				if (delta < 0)
 				{
 					if (secondaryHelper != null && secondaryHelper.Visible && secondaryHelper.c())
-						o();
+						Updationgroups();
 				}
 				else if (delta > 0 && primaryHelper != null && primaryHelper.Visible && primaryHelper.c())
-					n();
+					UpScroll();
 			}
 		}
 
@@ -1179,7 +1179,7 @@ namespace Janus.Windows.ButtonBar
 					if (cancelArgs.Cancel)
 					{
 						value.state = ItemState.Normal;
-						value.a(false);
+						value.SetSelected(false);
 						Invalidate();
 						return;
 					}
@@ -1188,13 +1188,13 @@ namespace Janus.Windows.ButtonBar
 					if (selectedItem != null)
 					{
 						selectedItem.state = ItemState.Normal;
-						selectedItem.a(false);
+						selectedItem.SetSelected(false);
 						Invalidate(Rectangle.Inflate(selectedItem.Boundaries, 4, 4));
 						Update();
 					}
 					selectedItem = value;
 					if (selectedItem != null)
-						selectedItem.a(true);
+						selectedItem.SetSelected(true);
 					EventArgs selectedArgs = new EventArgs();
 					OnItemSelected(selectedArgs);
 					if (selectedItem != null)

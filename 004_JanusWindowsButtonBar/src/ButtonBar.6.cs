@@ -61,11 +61,11 @@ namespace Janus.Windows.ButtonBar
 			// area the second loop wins and the item's top (or left) edge is what ends up visible.
 			// Vertically the bottom test uses RectangleOuter but the top test uses RectangleInner.
 			if (orientation == ButtonBarOrientation.Vertical) {
-				while (item.Boundaries.Bottom > clientArea.Bottom) this.ScrollDown();
-				while (item.Boundaries.Top < clientArea.Top) this.ScrollUp();
+				while (item.Boundaries.Bottom > clientArea.Bottom) this.Updationgroups();
+				while (item.Boundaries.Top < clientArea.Top) this.UpScroll();
 			} else {
-				while (item.Boundaries.Right > clientArea.Right) this.ScrollDown();
-				while (item.Boundaries.Left < clientArea.Left) this.ScrollUp();
+				while (item.Boundaries.Right > clientArea.Right) this.Updationgroups();
+				while (item.Boundaries.Left < clientArea.Left) this.UpScroll();
 			}
 			this.Invalidate();
 		}
@@ -116,7 +116,7 @@ namespace Janus.Windows.ButtonBar
 						activeGroup.SetSelected(true);
 
 					// Deselect current item of the previous group.
-					this.SetSelectedItem(null);
+					this.SelectedItem = null;
 					// clWnd is cleared on every group change. EnsureVisible relies on this and
 					// calls Update after switching groups so it is rebuilt before scrolling.
 					clWnd = null;
@@ -509,7 +509,7 @@ namespace Janus.Windows.ButtonBar
 			if (area == ButtonBarArea.GroupHeader) {
 				group = (ButtonBarGroup)o;
 				fmtLayoutMain = null;
-				fmtLayoutMain = fmtLayoutStyle.Merge(fmtHeaderStyle);
+				fmtLayoutMain = fmtLayoutStyle.Merge(groupsFormatStyle);
 				fmtLayout = fmtLayoutMain.Merge(group.FormatStyle);
 				bEnabled = this.Enabled && group.Enabled;
 
@@ -517,7 +517,7 @@ namespace Janus.Windows.ButtonBar
 				if (group.state == ItemState.Focus || group.state == ItemState.SelectedFocus)
 				{
 					if (bEnabled != false)
-						fmtLayout = fmtLayout.Merge(fmtActiveStyle);
+						fmtLayout = fmtLayout.Merge(hoverGroupFormatStyle);
 				}
 				// Else just return the ButtonBarFormatStyle.
 				return fmtLayout;
@@ -535,7 +535,7 @@ namespace Janus.Windows.ButtonBar
 			}
 
 			// Set the ButtonBarFormatStyle.
-			ButtonBarFormatStyle fmtLayoutMainItems = fmtLayoutStyle.Merge(fmtItemStyle);
+			ButtonBarFormatStyle fmtLayoutMainItems = fmtLayoutStyle.Merge(itemsFormatStyle);
 			fmtLayoutMainItems = fmtLayoutMainItems.Merge(grp.ItemsFormatStyle);
 
 			if (area == ButtonBarArea.Item) {
@@ -543,15 +543,15 @@ namespace Janus.Windows.ButtonBar
 				// Is it selected?
 				if (btnItem.state == ItemState.Selected)
 				{
-					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtSelectedStyle);
+					fmtLayoutMainItems = fmtLayoutMainItems.Merge(selectedItemFormatStyle);
 				}
 				else if (btnItem.state == ItemState.Focus)
 				{
-					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtItemActiveStyle);
+					fmtLayoutMainItems = fmtLayoutMainItems.Merge(hoverItemFormatStyle);
 				}
 				else if (btnItem.state == ItemState.SelectedFocus)	{
-					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtSelectedStyle);
-					fmtLayoutMainItems = fmtLayoutMainItems.Merge(fmtItemActiveStyle);
+					fmtLayoutMainItems = fmtLayoutMainItems.Merge(selectedItemFormatStyle);
+					fmtLayoutMainItems = fmtLayoutMainItems.Merge(hoverItemFormatStyle);
 				}
 				// Else just return the ButtonBarFormatStyle.
 				return fmtLayoutMainItems;
@@ -654,13 +654,13 @@ namespace Janus.Windows.ButtonBar
 			}
 			if (area == ButtonBarArea.GroupHeader) {
 				ButtonBarFormatStyle fmpLayoutVSGroup = null;
-				fmpLayoutVSGroup = fmtLayoutStyle.Merge(fmtHeaderStyle);
+				fmpLayoutVSGroup = fmtLayoutStyle.Merge(groupsFormatStyle);
 				ButtonBarFormatStyle fmtLayoutGroupHeader = fmpLayoutVSGroup.Merge(grp.FormatStyle);
 				this.DrawGroup(g, grp, grp.Bounds, fmtLayoutGroupHeader, false);
 				fmtLayoutGroupHeader.DisposeResources();
 				fmpLayoutVSGroup.DisposeResources();
 			} else {
-				ButtonBarFormatStyle fmtLayoutMainItems = fmtLayoutStyle.Merge(fmtItemStyle);
+				ButtonBarFormatStyle fmtLayoutMainItems = fmtLayoutStyle.Merge(itemsFormatStyle);
 				fmtLayoutMainItems = fmtLayoutMainItems.Merge(grp.ItemsFormatStyle);
 				if (area == ButtonBarArea.GroupBackground) {
 					// The caller's clip is saved, the clip is narrowed to the items area, and the
@@ -738,13 +738,13 @@ namespace Janus.Windows.ButtonBar
 				if ((groupAppearance == GroupAppearance.Light3D) && (gradientRenderingStyle != VisualStyle.Office2003)) {
 					actualGroupAppearance = GroupAppearance.Standard;
 				}
-				actualFmtStyle = fmtStyleHeader.Merge(fmtActiveStyle);
+				actualFmtStyle = fmtStyleHeader.Merge(hoverGroupFormatStyle);
 			} else if (group.state == ItemState.Selected || group.state == ItemState.SelectedFocus) {
 				if (gradientRenderingStyle != VisualStyle.Office2003) {
 					paintWhite = true;
 				} else {
 					bChecked = true;
-					actualFmtStyle = fmtStyleHeader.Merge(fmtActiveStyle);
+					actualFmtStyle = fmtStyleHeader.Merge(hoverGroupFormatStyle);
 				}
 			}
 			groupHeaderPainter.BackColor = actualFmtStyle.BackColor;
@@ -821,12 +821,12 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 
-			Image groupImg = GetItemImage(group);
+			Image groupImg = c(group);
 			Size sizImg;
 			int imgHeight, imgWidth, imgTop, imgLeft;
 			int imageIndex;
 			if (groupImg != null || group.Icon != null) {
-				sizImg = GetImageSize(group);
+				sizImg = GetGroupImageSize(group);
 
 				imgHeight = sizImg.Height;
 				imgWidth = sizImg.Width;
@@ -862,7 +862,7 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				if (IsThemed(ThemedArea.Groups) == false) {
-					imageIndex = GetImageIndex(group);
+					imageIndex = b(group);
 					JNSN.DrawImage(g, group.Icon, groupImg, imageIndex, enabledGrps,
 						bEnabled, rcText, fmtStyleHeader.BackColor);
 				}

@@ -370,9 +370,9 @@ namespace Janus.Windows.ButtonBar
 					{
 						// Hidden items get empty rectangles so stale bounds are not reused. An
 						// empty rectangle never intersects the clip, so they are skipped.
-						item.c(Rectangle.Empty);
-						item.b(Rectangle.Empty);
-						item.a(Rectangle.Empty);
+						item.Boundaries = Rectangle.Empty;
+						item.TextBounds = Rectangle.Empty;
+						item.ImageBoundaries = Rectangle.Empty;
 						continue;
 					}
 					Rectangle itemRect = Rectangle.Intersect(rec2, item.Boundaries);
@@ -401,9 +401,9 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!item.Visible)
 					{
-						item.c(Rectangle.Empty);
-						item.b(Rectangle.Empty);
-						item.a(Rectangle.Empty);
+						item.Boundaries = Rectangle.Empty;
+						item.TextBounds = Rectangle.Empty;
+						item.ImageBoundaries = Rectangle.Empty;
 						continue;
 					}
 					// Union covers image and text. If only the text is invalidated, the item is
@@ -752,7 +752,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		private void a(Graphics grfx, Rectangle clipRectangle, bool b)
 		{
-			ButtonBarFormatStyle ControlAreaStyle = this.E();
+			ButtonBarFormatStyle ControlAreaStyle = this.CreateDefaultFormatStyle();
 
 			System.Drawing.Rectangle rec = base.ClientRectangle;
 			VisualStyle vs = c(ThemedArea.Background);
@@ -786,7 +786,7 @@ namespace Janus.Windows.ButtonBar
 				if (s.BackColor.IsEmpty)
 					s.BackColor = this.BackColor;
 
-				System.Drawing.Brush backgroundBrush = s.b(base.ClientRectangle);
+				System.Drawing.Brush backgroundBrush = s.GetBackBrush(base.ClientRectangle);
 				if (backgroundBrush != null)
 				{
 					grfx.FillRectangle(backgroundBrush, clipRectangle);
@@ -1095,7 +1095,7 @@ namespace Janus.Windows.ButtonBar
 			//Create the rectangle to draw the image stretch
 			if (selectionArea == SelectionArea.FullItem)
 			{
-				imageToDraw = item.a();
+				imageToDraw = item.ImageBoundaries;
 			}
 			else
 			{

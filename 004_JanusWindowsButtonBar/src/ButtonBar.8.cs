@@ -57,17 +57,17 @@ namespace Janus.Windows.ButtonBar
             txtRect.X += 2;
             txtRect.Width -= 2;
             int imageWidth, imageHeight;
-            Image image = getImage(item);
+            Image image = c(item);
             bool drawSelected = false;
             GroupAppearance appearance = GroupAppearance.Flat;
             bool drawSelected1 = false, drawHot = false;
             bool themed = this.IsThemed(ThemedArea.Items);
-            bool imageEnabled = item.Enabled && Enabled && currentGroup.Enabled;
+            bool imageEnabled = item.Enabled && Enabled && activeGroup.Enabled;
 
-            Size imageSize = GetImageSize(item);
+            Size imageSize = GetItemImageSize(item);
             imageHeight = imageSize.Height;
             imageWidth = imageSize.Width;
-            VisualStyle visualStyle = GetVisualStyle(ThemedArea.Items);
+            VisualStyle visualStyle = c(ThemedArea.Items);
 
             if (item.ImageAlignment == Alignment.Near)
             {
@@ -207,7 +207,7 @@ namespace Janus.Windows.ButtonBar
             }
             else if (showSmallImages)
             {
-                int imageIndex = this.getIcon(item);
+                int imageIndex = this.b(item);
                 JNSN.DrawImage(graphics, item.Icon, image, imageIndex,
                     largeButtons, imageEnabled, imageRect,
                     style.BackColor);
@@ -471,42 +471,42 @@ namespace Janus.Windows.ButtonBar
         private ButtonBarFormatStyle CreateDefaultFormatStyle()
         {
             ButtonBarFormatStyle style = new ButtonBarFormatStyle();
-            // New styles take the effective alpha modes, with Empty already resolved to AlphaMode.
-            style.SetAlpha(this.alpha, this.GetBackColorAlphaMode(), this.GetForeColorAlphaMode());
+            // New styles take the effective alphaTransparency modes, with Empty already resolved to AlphaMode.
+            style.SetAlpha(this.alphaTransparency, this.GetBackColorAlphaMode(), this.GetForeColorAlphaMode());
             style.BackColor = this.BackColor;
             style.ForeColor = this.ForeColor;
             return style;
         }
         /// <summary>
-        /// Specifies the level of alpha (transparency) used to draw the objects 
+        /// Specifies the level of alphaTransparency (transparency) used to draw the objects 
         /// in the ButtonBar control.
         /// </summary>
         /// <remarks>
-        /// Negative values corresponds to a setting that modifies the alpha 
+        /// Negative values corresponds to a setting that modifies the alphaTransparency 
         /// based on the background Alpha value. Positive values corresponds to 
         /// a fixed-value setting.
         /// </remarks>
-        [DefaultValue(-1), Description("Specifies the level of alpha (transparency) used to draw the objects in the ButtonBar control.")]
+        [DefaultValue(-1), Description("Specifies the level of alphaTransparency (transparency) used to draw the objects in the ButtonBar control.")]
         public int Alpha
         {
-            get { return alpha; }
+            get { return alphaTransparency; }
             set
             {
                 // Accepted range is -1 to 255. -1 is the background-based setting, and 0 to 255 is
-                // a fixed alpha.
+                // a fixed alphaTransparency.
                 if (value < -1 || value > 255)
                     throw new ArgumentOutOfRangeException();
-                if (value != this.alpha)
+                if (value != this.alphaTransparency)
                 {
-                    alpha = value;
+                    alphaTransparency = value;
                     Invalidate();
                 }
             }
         }
         /// <summary>
-        /// Specifies the level of alpha to use in the ButtonBar control.
+        /// Specifies the level of alphaTransparency to use in the ButtonBar control.
         /// </summary>
-        [Description("Specifies the level of alpha to use in the ButtonBar control."), DefaultValue(AlphaMode.Opaque)]
+        [Description("Specifies the level of alphaTransparency to use in the ButtonBar control."), DefaultValue(AlphaMode.Opaque)]
         public AlphaMode AlphaMode
         {
             get { return alphaMode; }
@@ -526,12 +526,12 @@ namespace Janus.Windows.ButtonBar
             }
         }
         /// <summary>
-        /// Specifies the level of alpha (transparency) to use in the background.
+        /// Specifies the level of alphaTransparency (transparency) to use in the background.
         /// </summary>
         /// <remarks>
-        /// If this propery is Empty, the alpha specified in <see cref="AlphaMode"/> is used.
+        /// If this propery is Empty, the alphaTransparency specified in <see cref="AlphaMode"/> is used.
         /// </remarks>
-        [Description("Specifies the level of alpha (transparency) to use in the background."), DefaultValue(AlphaMode.Empty)]
+        [Description("Specifies the level of alphaTransparency (transparency) to use in the background."), DefaultValue(AlphaMode.Empty)]
         public AlphaMode BackColorAlphaMode
         {
             get { return backgroundAlphaMode; }
@@ -550,12 +550,12 @@ namespace Janus.Windows.ButtonBar
         {
         }
         /// <summary>
-        /// Specifyies the level of alpha (transparency) to use in the foreground.
+        /// Specifyies the level of alphaTransparency (transparency) to use in the foreground.
         /// </summary>
         /// <remarks>
-        /// If thi property is Empty, the alpha specified in <see cref="AlphaMode"/> is used.
+        /// If thi property is Empty, the alphaTransparency specified in <see cref="AlphaMode"/> is used.
         /// </remarks>
-        [Description("Specifyies the level of alpha (transparency) to use in the foreground."), DefaultValue(AlphaMode.Empty)]
+        [Description("Specifyies the level of alphaTransparency (transparency) to use in the foreground."), DefaultValue(AlphaMode.Empty)]
         public AlphaMode ForeColorAlphaMode
         {
             get { return fontAlphaMode; }

@@ -80,16 +80,16 @@ namespace Janus.Windows.ButtonBar
             bool handled = false;
             if (this.bar != null)
             {
-                if (this.bar.IsOwnerDrawn(OwnerDrawnArea.GroupBackground))
+                if (this.bar.a(OwnerDrawnArea.GroupBackground))
                 {
                     DrawButtonBarAreaEventArgs args = new DrawButtonBarAreaEventArgs(
                         e.Graphics, this.bar, ButtonBarArea.GroupBackground,
                         this.bar.workArea, this.currentGroup);
-                    this.bar.OnDrawArea(args);
+                    this.bar.RaiseDrawButtonBarArea(args);
                     handled = args.Handled;
                 }
                 if (!handled)
-                    this.bar.PaintBar(e.Graphics, base.ClientRectangle, e.ClipRectangle);
+                    this.bar.DrawControlBackground(e.Graphics, base.ClientRectangle, e.ClipRectangle);
             }
         }
         protected override void Dispose(bool disposing)

@@ -102,7 +102,7 @@ namespace Janus.Windows.ButtonBar
         public void InvokeOnClick()
         {
             if (ButtonBar != null)
-                ButtonBar.InvokeItemClick(this);
+                ButtonBar.d(this);
         }
 
         /// <summary>
