@@ -899,7 +899,7 @@ namespace Janus.Windows.Schedule
 
                     if (this.view == ScheduleView.SingleDay)
                     {
-                        if (this.agu)
+                        if (this.multiOwner)
                             this.dayAppointments = dayEntries[dayColumn.GetDate(), dayColumn.GetOwner()]._Apps;
                         else
                             this.dayAppointments = dayEntries[dayColumn.GetDate()]._Apps;
@@ -910,7 +910,7 @@ namespace Janus.Windows.Schedule
 
                     if (nextAppointmentRectangle != null)
                     {
-                        if (this.agu)
+                        if (this.multiOwner)
                             this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                         // The selection starts no earlier than the column's date. For example, an
@@ -931,7 +931,7 @@ namespace Janus.Windows.Schedule
                 {
                     dayColumn = this.dayColumns[index];
 
-                    if (this.agu)
+                    if (this.multiOwner)
                         this.dayAppointments = dayEntries[dayColumn.GetDate(), dayColumn.GetOwner()]._Apps;
                     else
                         this.dayAppointments = dayEntries[dayColumn.GetDate()]._Apps;
@@ -941,7 +941,7 @@ namespace Janus.Windows.Schedule
 
                     if (nextAppointmentRectangle != null)
                     {
-                        if (this.agu)
+                        if (this.multiOwner)
                             this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                         start = dayColumn.GetDate();
@@ -1035,7 +1035,7 @@ namespace Janus.Windows.Schedule
                     {
 
                         startDayColumn = this.dayColumns[columnIndex];
-                        if (this.agu)
+                        if (this.multiOwner)
                             this.dayAppointments = dayEntries[startDayColumn.GetDate(), startDayColumn.GetOwner()]._Apps;
                         else
                             this.dayAppointments = dayEntries[startDayColumn.GetDate()]._Apps;
@@ -1050,7 +1050,7 @@ namespace Janus.Windows.Schedule
                         if (nextAppointmentRectangle != null)
                         {
 
-                            if (this.agu)
+                            if (this.multiOwner)
                                 this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                             break;
@@ -1063,7 +1063,7 @@ namespace Janus.Windows.Schedule
                     {
 
                         startDayColumn = this.dayColumns[columnIndex];
-                        if (this.agu)
+                        if (this.multiOwner)
                             this.dayAppointments = dayEntries[startDayColumn.GetDate(), startDayColumn.GetOwner()]._Apps;
                         else
                             this.dayAppointments = dayEntries[startDayColumn.GetDate()]._Apps;
@@ -1076,7 +1076,7 @@ namespace Janus.Windows.Schedule
 
                         if (nextAppointmentRectangle != null)
                         {
-                            if (this.agu)
+                            if (this.multiOwner)
                                 this.CurrentOwner = this.GetOwnerInternal(nextAppointmentRectangle.Appointment.Owner);
 
                             break;

@@ -188,8 +188,8 @@ namespace Janus.Windows.Schedule
             // default and clears the data binding.
             if(layoutToApply == null || layoutToApply.LayoutString == string.Empty)
             {
-                this.LoadLayoutReader(new JanusLayoutReader(), PersistenceMode.None);
-                this.SetDataBinding(null, new BindingMemberInfo(""), true);
+                this.Layout(new JanusLayoutReader(), PersistenceMode.None);
+                this.SetDataConnection(null, new BindingMemberInfo(""), true);
             }
             else
             {
@@ -200,7 +200,7 @@ namespace Janus.Windows.Schedule
                 Janus.Windows.Common.Layouts.PropertyValue schedulerPropertyValue = layoutReader[DesignTimeStandardLayoutKey];
                 if (schedulerPropertyValue != null) schedulerPropertyValue.DeserializeObject(this);
                 // Binding comes from currentLayout, not from the layout GetProperLayout returned.
-                this.SetDataBinding(this.currentLayout.DataSource, new BindingMemberInfo(this.currentLayout.DataMember), true);
+                this.SetDataConnection(this.currentLayout.DataSource, new BindingMemberInfo(this.currentLayout.DataMember), true);
                 //call LayoutLoad if the control is not in the process of loading itself                
                 if(!this.loadingLayout) this.OnLayoutLoad(EventArgs.Empty);
             }
@@ -233,10 +233,10 @@ namespace Janus.Windows.Schedule
 			if (schedulerPropertyValue != null) 
 			{
 				// Reads with the resolved layout's own persistence settings, not the control's.
-				this.LoadLayoutReader(schedulerPropertyValue.GetLayoutReader(), layout.PersistenceMode);
+				this.Layout(schedulerPropertyValue.GetLayoutReader(), layout.PersistenceMode);
 				// Unlike ApplyLayout, this rebinds to the control's own dataSource and dataMember,
 				// not the layout's.
-				this.SetDataBinding(this.dataSource, this.dataMember, true);
+				this.SetDataConnection(this.dataSource, this.dataMember, true);
 			}           
         }
 
@@ -272,7 +272,7 @@ namespace Janus.Windows.Schedule
                         // null.
                         JanusLayoutReader rootLayoutReader = JanusLayoutReader.FromString(value);
                         Janus.Windows.Common.Layouts.PropertyValue schedulerPropertyValue = rootLayoutReader[DesignTimeStandardLayoutKey];
-                        this.LoadLayoutReader(schedulerPropertyValue.GetLayoutReader(), PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates);
+                        this.Layout(schedulerPropertyValue.GetLayoutReader(), PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates);
                     }
                     catch(Exception ex)
                     {
@@ -281,7 +281,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    this.LoadLayoutReader(new JanusLayoutReader(), PersistenceMode.None);                    
+                    this.Layout(new JanusLayoutReader(), PersistenceMode.None);                    
                 }
             }
         }
@@ -305,7 +305,7 @@ namespace Janus.Windows.Schedule
 						ScheduleLayout root = new ScheduleLayout();
 						root.PersistenceMode = PersistenceMode.Fields | PersistenceMode.FormatConditions | PersistenceMode.StoredFilters | PersistenceMode.FilterCondition | PersistenceMode.InternalImageList | PersistenceMode.Dates;
 						JanusLayoutWriter schedulerLayoutWriter = new JanusLayoutWriter();
-						this.SaveToWriter(schedulerLayoutWriter, root.PersistenceMode);
+						this.Layout(schedulerLayoutWriter, root.PersistenceMode);
 						JanusLayoutWriter.StoreInLayout(DesignTimeStandardLayoutKey, schedulerLayoutWriter, root);
 						root.DataMember = DataMember;
 						root.DataSource = DataSource;
@@ -434,7 +434,7 @@ namespace Janus.Windows.Schedule
             // together with the current DataMember and DataSource.
             ScheduleLayout root = new ScheduleLayout();
             JanusLayoutWriter schedulerLayoutWriter = new JanusLayoutWriter();
-            this.SaveToWriter(schedulerLayoutWriter, root.PersistenceMode);
+            this.Layout(schedulerLayoutWriter, root.PersistenceMode);
             JanusLayoutWriter.StoreInLayout(Schedule.DesignTimeStandardLayoutKey, schedulerLayoutWriter, root);
             root.DataMember = DataMember;
             root.DataSource = DataSource;

@@ -3,6 +3,7 @@ using System.Collections;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
+using Janus.Windows.Common.Layouts;
 
 namespace Janus.Windows.Schedule
 {
@@ -542,6 +543,17 @@ namespace Janus.Windows.Schedule
 		{
 			ScheduleFormatStyle used = style == null ? this.AppointmentsFormatStyle : style;
 			return used == null ? this.Font : used.GetFont(this.Font);
+		}
+
+		/// <summary>
+		/// The view is written with the layout even when the appearance properties it is kept with
+		/// are left out.
+		/// </summary>
+		internal void SaveViewState(JanusLayoutWriter writer)
+		{
+			bool appearanceWritten = this.currentLayout == null || (this.currentLayout.GetExcludedPersistence() & PersistenceMode.AppearanceProperties) == 0;
+			if (!appearanceWritten && this.View != default(ScheduleView))
+				writer.AddValue("View", this.View);
 		}
 
 		/// <summary>The time of day the day view starts at.</summary>

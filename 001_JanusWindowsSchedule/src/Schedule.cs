@@ -474,7 +474,7 @@ namespace Janus.Windows.Schedule
 				propertyValue2.DeserializeObject(owners);
 			}
 			this.RefreshOwners();
-			this.SetDataBinding(null, new BindingMemberInfo(""), false);
+			this.SetDataConnection(null, new BindingMemberInfo(""), false);
 			PropertyValue propertyValue3 = info["ScheduleAppointments"];
 			// Both appointment collections are created again and the recurrence list is emptied,
 			// so nothing from before the load is kept. The stored items go into allAppointments,
@@ -559,37 +559,37 @@ namespace Janus.Windows.Schedule
 				currentLayout.Update();
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.Fields) == 0)
 				{
-					this.SaveFields(writer);
+					this.WriteFields(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.FormatConditions) == 0)
 				{
-					this.SaveFormatConditions(writer);
+					this.WriteFormatConditions(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.StoredFilters) == 0)
 				{
-					this.SaveStoredFilters(writer);
+					this.WriteStoredFilters(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.FilterCondition) == 0)
 				{
-					this.SaveFilterCondition(writer);
+					this.WriteFilterCondition(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.InternalImageList) == 0)
 				{
-					this.SaveImageList(writer);
+					this.WriteImageList(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.AppearanceProperties) == 0)
 				{
-					this.SaveAppearanceProperties(writer);
+					this.ReadFormatStyles(writer);
 				}
 				if ((currentLayout.GetExcludedPersistence() & PersistenceMode.OtherProperties) == 0)
 				{
-					this.SaveOtherProperties(writer);
+					this.SaveToWriter(writer);
 				}
 				// Dates are written only in Day view with more than one date, because a single
 				// date is already covered by the view state.
 				if (View == ScheduleView.Day && dates.Count > 1)
 				{
-					this.SaveDates(writer);
+					this.WriteDates(writer);
 				}
 				this.SaveViewState(writer);
 				// The working hours schema is written only when it differs from its default, which
@@ -602,17 +602,17 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				this.SaveFields(writer);
+				this.WriteFields(writer);
 				this.SaveViewState(writer);
-				this.SaveFormatConditions(writer);
-				this.SaveStoredFilters(writer);
-				this.SaveFilterCondition(writer);
-				this.SaveImageList(writer);
-				this.SaveAppearanceProperties(writer);
-				this.SaveOtherProperties(writer);
+				this.WriteFormatConditions(writer);
+				this.WriteStoredFilters(writer);
+				this.WriteFilterCondition(writer);
+				this.WriteImageList(writer);
+				this.ReadFormatStyles(writer);
+				this.SaveToWriter(writer);
 				if (View == ScheduleView.Day && dates.Count > 1)
 				{
-					this.SaveDates(writer);
+					this.WriteDates(writer);
 					return;
 				}
 			}
@@ -637,7 +637,7 @@ namespace Janus.Windows.Schedule
 			if (initializing)
 			{
 				initializing = false;
-				this.SetDataBinding(dataSource, dataMember, true);
+				this.SetDataConnection(dataSource, dataMember, true);
 				currentLayout = layouts.CurrentLayout;
 				// The current layout is applied only when it is not the one already applied, so an
 				// applied layout is not applied twice. OnLayoutLoad is raised in either case.

@@ -192,7 +192,7 @@ namespace Janus.Windows.Schedule
 			
 			if (donLoadOproempty)
 			{
-				this.ReadOtherProperties(reader);
+				this.LoadLayoutReader(reader);
 			}
 
 			if (donLoxDate)
@@ -314,11 +314,11 @@ namespace Janus.Windows.Schedule
 			}
 			if ((mode & PersistenceMode.AppearanceProperties) != 0)
 			{
-				this.WriteAppearanceProperties(writer);
+				this.ReadFormatStyles(writer);
 			}
 			if ((mode & PersistenceMode.OtherProperties) != 0)
 			{
-				this.WriteOtherProperties(writer);
+				this.SaveToWriter(writer);
 			}
 			
 			// Empty member names are omitted, and the reader defaults each one to string.Empty, so
@@ -340,9 +340,9 @@ namespace Janus.Windows.Schedule
 				writer.AddValue("OwnerMember", this.OwnerMember);
 			}
 			// The flag is written only when true, which matches the reader's default of false.
-			if (this.agu)
+			if (this.multiOwner)
 			{
-				writer.AddValue("ShowMultiOwnerList", this.agu); 
+				writer.AddValue("ShowMultiOwnerList", this.multiOwner); 
 			}
 			
 			if (this.workingHoursSchema.ShouldSerialize())
