@@ -2711,9 +2711,9 @@ WHERE D.DealUC = @dealID
 GO
 
 -- Contact lists (dsGeneralReports.Crystal_GetContactsLong; the short list reads fewer of the columns and is the same
--- rows): the contacts of the chosen entry types and statuses, one row a location. @ContactGroupToPrint 1: all
--- contacts (the private ones of others only with @CanPrintOthersContacts), 2: those the users @UserID own, 3: those
--- the users @SelectedUsers own.
+-- rows): the contacts of the chosen entry types (their own or one of tblABookEntryTypeDetail) and statuses, one row a
+-- location. @ContactGroupToPrint 1: all contacts (the private ones of others only with @CanPrintOthersContacts), 2: those
+-- the users @UserID own, 3: those the users @SelectedUsers own.
 CREATE PROCEDURE usp_Crystal_GetContactsLong_Teams
 	@TeamString varchar(4000) = '0',
 	@ABookEntryTypeUC varchar(200) = '',
@@ -2745,7 +2745,9 @@ LEFT JOIN tblABookEntryType ET ON ET.ABookEntryTypeUC = AB.ABookEntryTypeUC_FK
 LEFT JOIN tblStatus S ON S.StatusUC = AB.ABookStatusUC_FK
 LEFT JOIN tblAddressBook MC ON MC.ABookUniqueCode = AB.ABookMainContactUC_FK
 WHERE ISNULL(AB.ABookDeleted, 0) = 0
-	AND (ISNULL(@ABookEntryTypeUC, '') = '' OR CHARINDEX(',' + ISNULL(AB.ABookEntryTypeUC_FK, '') + ',', ',' + @ABookEntryTypeUC + ',') > 0)
+	AND (ISNULL(@ABookEntryTypeUC, '') = '' OR CHARINDEX(',' + ISNULL(AB.ABookEntryTypeUC_FK, '') + ',', ',' + @ABookEntryTypeUC + ',') > 0
+		OR EXISTS (SELECT * FROM tblABookEntryTypeDetail ED WHERE ED.ABookUniqueCode_FK = AB.ABookUniqueCode
+			AND CHARINDEX(',' + ED.ABookEntryTypeUC_FK + ',', ',' + @ABookEntryTypeUC + ',') > 0))
 	AND (ISNULL(@ABookStatusUC_FK, '') = '' OR CHARINDEX(',' + CAST(AB.ABookStatusUC_FK AS varchar(20)) + ',', ',' + @ABookStatusUC_FK + ',') > 0)
 	AND ((ISNULL(@ContactGroupToPrint, 1) NOT IN (2, 3) AND (ISNULL(AB.ABookIsPrivate, 0) = 0 OR ISNULL(@CanPrintOthersContacts, 0) = 1
 			OR EXISTS (SELECT * FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND ISNULL(RU.Deleted, 0) = 0
