@@ -15,6 +15,19 @@ namespace Janus.Windows.Schedule
         private int direction = -1;
         private bool m_HotTracking = false;
 
+        /// <summary>Points the arrow at the earlier (negative) or later hidden appointments.</summary>
+        internal void SetDirection(int direction)
+        {
+            this.direction = direction;
+            this.Invalidate();
+        }
+
+        /// <summary>Shows or hides the arrow.</summary>
+        internal void SetActive(bool active)
+        {
+            this.Visible = active;
+        }
+
         /// <summary>
         /// Init method for drawing previous or next appointments arrows.
         /// </summary>

@@ -13,6 +13,25 @@ namespace Janus.Windows.Schedule
     private TimeSpan snoozedInterval;
     private TimeSpan reminderInterval;
     private string soundWavFile = string.Empty;
+    // Set once the reminder has been shown for its time; cleared when it is due again.
+    private bool fired;
+
+    internal void SetFired(bool fired)
+    {
+      this.fired = fired;
+    }
+
+    /// <summary>An enabled reminder that has not yet been shown.</summary>
+    internal bool IsActive()
+    {
+      return this.enabled && !this.fired;
+    }
+
+    /// <summary>The reminder is on and not turned off on the occurrence it belongs to.</summary>
+    internal bool IsReminderEnabled
+    {
+      get { return this.enabled && (this.appointment == null || !this.appointment.reminderDisabled); }
+    }
 
     /// <summary>A new reminder of an appointment starts with the defaults its layout omits: off, 15 minutes ahead, 5 minute snooze.</summary>
     internal Reminder(ScheduleAppointment appointment)

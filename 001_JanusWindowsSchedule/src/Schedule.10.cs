@@ -32,7 +32,7 @@ namespace Janus.Windows.Schedule
 			allAppointments.DetachAll();
 			this.appointments.DetachAll();
 			this.currentAppointment = null;
-			this.selectedAppointments.a();
+			this.selectedAppointments.RemoveAllSilent();
 			this.reminderAppointment = null;
 			this.nextReminderTime = DateTime.MaxValue;
 
@@ -287,7 +287,7 @@ namespace Janus.Windows.Schedule
 
 					if (this.FilterConditionApplied != null)
 					{
-						if (this.FilterConditionApplied.a(app))
+						if (this.FilterConditionApplied.Execute(app))
 						{
 							this.appointments.AddInternal(app);
 							app.schedule = null;
@@ -459,7 +459,7 @@ namespace Janus.Windows.Schedule
 							{
 								index++;
 								temp = temp.AddDays(1);
-								dayColumns[index].a(true);
+								dayColumns[index].SetHasMoreAppointments(true);
 							}
 							else
 								break;
@@ -638,7 +638,7 @@ namespace Janus.Windows.Schedule
 				if (newbtn !=  null)
 				{
 					newbtn.date = date;
-					newbtn.a(val);
+					newbtn.SetDirection(val);
 					newbtn.mode = mode;
 				}
 				else

@@ -367,7 +367,7 @@ namespace Janus.Windows.Schedule
 				// skipped.
 				for (i = this.rowScroller.FirstVisibleRow; i < intervalRow.GetRows().Count; i++)
 				{
-					colApp = intervalRow.GetRows().GetArea(i);
+					colApp = intervalRow.GetRows().GetAt(i);
 					colBounds = colApp.Bounds;
 					dirtyRect = Rectangle.Intersect(clippingRegion, colBounds);
 					if (!dirtyRect.IsEmpty)
@@ -1368,7 +1368,7 @@ namespace Janus.Windows.Schedule
 							{	
 								this.RefreshAppointments(app, false);
 							}
-							this.recurrenceAppointments.AddMaster(app);
+							this.recurrenceAppointments.Add(app);
 						}
 
 
@@ -1384,7 +1384,7 @@ namespace Janus.Windows.Schedule
 							// Appointments failing the filter pass through ApplyFilter with the
 							// filtering flag set and keep ScheduleRoot. Matching ones have
 							// ScheduleRoot cleared.
-							if (!this.FilterConditionApplied.IsMatching(app))
+							if (!this.FilterConditionApplied.Execute(app))
 							{
 								app.removingByFilter = true;
 								this.Appointments.Detach(app);

@@ -527,7 +527,7 @@ namespace Janus.Windows.Schedule
 					// zb. The originals go back into aez, and abp is pointed back at its original.
 					if (this.copyAppointmentWhileDragging)
 					{
-						this.selectedAppointments.a();
+						this.selectedAppointments.RemoveAllSilent();
 						foreach (ScheduleAppointment sa in this.draggedAppointments)
 						{
 							sa.InitializerDate(sa.sourceAppointment.StartTime, sa.sourceAppointment.EndTime, sa.sourceAppointment.Owner);
@@ -1157,8 +1157,8 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (ScheduleHourRange sbr in difcol.GetHourRanges())
 				{
-					if (DateRangeUtility.a(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
-						return sbr.a();
+					if (JNSAD.a(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
+						return sbr.Enabled;
 				}
 			}
 

@@ -311,7 +311,7 @@ namespace Janus.Windows.Schedule
 
 			// Whole weeks scrolled past the acm origin, in days. AddDays throws when the result
 			// falls outside the DateTime range, and then the label falls back to ze.
-			int i = (base.GetScrollInfo().GetValue() - firstVisibleRow) * 7;
+			int i = (base.verticalScroll.Value - firstVisibleRow) * 7;
 			try
 			{
 				date = currentDate.AddDays(i);
@@ -344,7 +344,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				hiddenAppointmentsWindow.PointDate = date;
+				hiddenAppointmentsWindow.date = date;
 				hiddenAppointmentsWindow.Invalidate();
 			}
 		}

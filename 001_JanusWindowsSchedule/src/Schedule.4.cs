@@ -1087,7 +1087,7 @@ namespace Janus.Windows.Schedule
 
             if (nextAppointmentRectangle != null)
             {
-                this.selectedAppointments.Reset();
+                this.selectedAppointments.RemoveAllSilent();
                 ScheduleAppointment newTaskRef = nextAppointmentRectangle.Appointment;
                 this.currentAppointment = newTaskRef;
                 newTaskRef.Selected = true;
@@ -1150,7 +1150,7 @@ namespace Janus.Windows.Schedule
 
                     if (nextAppointmentRectangle != null)
                     {
-                        this.selectedAppointments.Reset();
+                        this.selectedAppointments.RemoveAllSilent();
                         this.currentAppointment = nextAppointmentRectangle.Appointment;
                         nextAppointmentRectangle.Appointment.Selected = true;
                         // The editor opens only when act is set; selecting and scrolling happen

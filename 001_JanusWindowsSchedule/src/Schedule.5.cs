@@ -666,11 +666,11 @@ namespace Janus.Windows.Schedule
 				{
 					if (!multiSelect)
 					{
-						selectedAppointments.a();
+						selectedAppointments.RemoveAllSilent();
 					}
 					else if (ag() && CurrentOwner != null && !CurrentOwner.IsValueEqual(appointment.Owner))
 					{
-						selectedAppointments.a();
+						selectedAppointments.RemoveAllSilent();
 					}
 					currentAppointment = appointment;
 					appointment.Selected = !appointment.Selected;
@@ -679,7 +679,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (currentAppointment == null || !multiSelect)
 					{
-						selectedAppointments.a();
+						selectedAppointments.RemoveAllSilent();
 						currentAppointment = appointment;
 						m(appointment);
 					}
@@ -689,7 +689,7 @@ namespace Janus.Windows.Schedule
 						// abt is kept across aez.a() so that the Shift anchor survives the
 						// clearing of the selection.
 						ScheduleAppointment scheduleAppointment = currentAppointment;
-						selectedAppointments.a();
+						selectedAppointments.RemoveAllSilent();
 						currentAppointment = scheduleAppointment;
 						if (arrayList.Count > 0)
 						{
@@ -704,7 +704,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (selectedAppointments != null)
 					{
-						selectedAppointments.a();
+						selectedAppointments.RemoveAllSilent();
 					}
 					currentAppointment = appointment;
 					m(appointment);

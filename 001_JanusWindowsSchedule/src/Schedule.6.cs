@@ -760,7 +760,7 @@ namespace Janus.Windows.Schedule
                 {
                     flag = false;
                 }
-                this.dayCaptions.AddItem(dayCaptionHeader);
+                this.dayCaptions.Add(dayCaptionHeader);
             }
             if (this.dateCaptionFormat != "")
             {
@@ -1260,7 +1260,7 @@ namespace Janus.Windows.Schedule
                             // before the exception is rethrown, so it does not stay on screen
                             // without a row.
                             this.appointments.Detach(appointment);
-                            this.allAppointments.RemoveInternal(appointment);
+                            this.allAppointments.Detach(appointment);
                             throw ex;
                         }
                     }
@@ -1377,7 +1377,7 @@ namespace Janus.Windows.Schedule
                     if (appointment.Schedule == null) {
                         appointment.schedule = this;
                     }
-                    if (!this.FilterConditionApplied.Matches(appointment) && this.appointments.Contains(appointment)) {
+                    if (!this.FilterConditionApplied.Execute(appointment) && this.appointments.Contains(appointment)) {
                         appointment.removingByFilter = true;
                         this.appointments.Detach(appointment);
                         appointment.schedule = this;
@@ -1422,7 +1422,7 @@ namespace Janus.Windows.Schedule
                     if (appointment.Schedule == null) {
                         appointment.schedule = this;
                     }
-                    if (!this.FilterConditionApplied.Matches(appointment) && this.appointments.Contains(appointment)) {
+                    if (!this.FilterConditionApplied.Execute(appointment) && this.appointments.Contains(appointment)) {
                         appointment.removingByFilter = true;
                         this.appointments.Detach(appointment);
                         appointment.schedule = this;

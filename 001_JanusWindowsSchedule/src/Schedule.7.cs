@@ -93,7 +93,7 @@ namespace Janus.Windows.Schedule
 
                         // An appointment that fails the filter is taken out of zb, and one that
                         // passes is put into zb when it is absent.
-                        bool IsEvalAfterFilter = FilterConditionApplied.a(appointment);
+                        bool IsEvalAfterFilter = FilterConditionApplied.Execute(appointment);
 
                         if (!IsEvalAfterFilter)
                         {
@@ -255,7 +255,7 @@ namespace Janus.Windows.Schedule
                     if (updateAppointment.Schedule == null)
                         updateAppointment.schedule = this;
 
-                    if (!FilterConditionApplied.a(updateAppointment))
+                    if (!FilterConditionApplied.Execute(updateAppointment))
                     {
                         if (appointments.Contains(updateAppointment))
                         {
@@ -679,7 +679,7 @@ namespace Janus.Windows.Schedule
             if (ShouldSerializeWeekFont()) data.AddValue("WeekFont", weekFont);
             if (ShouldSerializeWorkingHourBackgroundStyle()) data.AddValue("WorkingHourBackgroundStyle", workingHourBackgroundStyle);
             if (this.VisualStyle != VisualStyle.Standard) data.AddValue("VisualStyle", this.VisualStyle);
-            if (VisualStyleAreas.a()) data.AddValue("VisualStyleAreas", VisualStyleAreas);
+            if (VisualStyleAreas.CanSerialize()) data.AddValue("VisualStyleAreas", VisualStyleAreas);
             if (defaultAlpha != 255) data.AddValue("BackgroundAlpha", defaultAlpha);
             if (defaultAlphaMode != AlphaMode.Opaque) data.AddValue("BackgroundAlphaMode", defaultAlphaMode);
             if (defaultBackColorAlphaMode != default(AlphaMode)) data.AddValue("BackColorBlendAlpha", defaultBackColorAlphaMode);

@@ -1217,7 +1217,7 @@ namespace Janus.Windows.Schedule
 				if (value != null)
 				{
 					ScheduleFilterCondition fc = value.FilterCondition;
-					if (fc != null && !(fc.HasFieldOwner(this)))
+					if (fc != null && !(fc.IsSourceChangeable(this)))
 					{
 						throw new InvalidOperationException("The specified FilterCondition cannot belong to this Schedule. The collections of ScheduleFields of the FilterCondition is not matching the collection of fields of the ScheduleAppointmentCollection.");
 					}
@@ -1233,11 +1233,11 @@ namespace Janus.Windows.Schedule
                         // Mark this as not belonging to the Schedule.
 						if (this.filterCondition is ScheduleFilterCondition)
 						{
-							((ScheduleFilterCondition)this.filterCondition).OwnerSchedule = null;
+							((ScheduleFilterCondition)this.filterCondition).owner = null;
 						}
 						else
 						{
-							((ScheduleStoredFilter)this.filterCondition).SetAsApplied(false);
+							((ScheduleStoredFilter)this.filterCondition).Applied = false;
 						}
 					}
 
@@ -1257,11 +1257,11 @@ namespace Janus.Windows.Schedule
                         {
                             if (this.filterCondition is ScheduleFilterCondition)
                             {
-                                ((ScheduleFilterCondition) this.filterCondition).OwnerSchedule =  this;
+                                ((ScheduleFilterCondition) this.filterCondition).owner =  this;
                             }
                             else
                             {
-                                ((ScheduleStoredFilter) this.filterCondition).SetAsApplied(true);
+                                ((ScheduleStoredFilter) this.filterCondition).Applied = true;
                             }
                         }
 

@@ -480,7 +480,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JanusCompareTarget.String;
+				return JanusCompareTarget.Text;
 			}
 			set
 			{
@@ -492,7 +492,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JanusFormatMode.None;
+				return JanusFormatMode.Default;
 			}
 			set
 			{
@@ -516,7 +516,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JanusFormatMode.None;
+				return JanusFormatMode.Default;
 			}
 			set
 			{

@@ -411,7 +411,7 @@ namespace Janus.Windows.Schedule
 				} 
 				else if (this.calendar != null) 
 				{
-					this.backColorAlphaMode = this.calendar.f();
+					this.backColorAlphaMode = this.calendar.GetFinalBackColorAlphaMode();
 				} 
 			} 
 			if (this.foreColorAlphaMode == AlphaMode.Empty) 
@@ -422,7 +422,7 @@ namespace Janus.Windows.Schedule
 				} 
 				else if (this.calendar != null) 
 				{
-					this.foreColorAlphaMode = this.calendar.g();
+					this.foreColorAlphaMode = this.calendar.GetFinalForeColorAlphaMode();
 				} 
 			} 
 			// Notification stays off for the whole life of this copy, so changing its properties

@@ -825,6 +825,23 @@ namespace Janus.Windows.Schedule
             layout.GenerateIncrementalSaveState();
         }
 
+        /// <summary>The layout (in this collection or below it) marked as the current one, or null.</summary>
+        internal ScheduleLayout GetCurrentLayout()
+        {
+            foreach (ScheduleLayout layout in this.List)
+            {
+                ScheduleLayout current = layout.GetFirstCurrentLayout();
+                if (current != null)
+                    return current;
+            }
+            return null;
+        }
+
+        internal ScheduleLayout CurrentLayout
+        {
+            get { return this.GetCurrentLayout(); }
+        }
+
         public void Remove(ScheduleLayout layout)
         {
             this.List.Remove(layout);

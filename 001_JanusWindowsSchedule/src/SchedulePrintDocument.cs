@@ -3343,7 +3343,7 @@ namespace Janus.Windows.Schedule
 							// DrawDayDateHeader moves printBounds down by 122, so the header must
 							// be drawn before any layout that reads printBounds.
 							if(showDateHeader)
-								this.DrawDayDateHeader(e.Graphics, schedule.Days.GetAt(0).GetDate());
+								this.DrawDayDateHeader(e.Graphics, schedule.Days[0].GetDate());
 							this.PreparePrintDayView(e.Graphics);
 							this.pageNumber = 0;
 						}

@@ -79,6 +79,12 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
+		/// <summary>The Schedule shows the selection again.</summary>
+		internal void UpdateActions()
+		{
+			this.schedule.RefreshSelectedAppointments();
+		}
+
 		private void SelectedChanged()
 		{
 			// Null arguments with EditType.None make the Schedule resynchronise from this list

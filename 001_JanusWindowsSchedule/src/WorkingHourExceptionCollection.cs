@@ -91,7 +91,7 @@ namespace Janus.Windows.Schedule
 			// The default covers all days, from 0:00 to 24:00. The back reference lets hour-range
 			// edits invalidate the schedule.
 			m_hourRange = new ScheduleHourRange(days, TimeSpan.Zero, new TimeSpan(24,0,0));
-			m_hourRange.us = this;
+			m_hourRange.owner = this;
 		}
 
 		/// <summary>

@@ -68,7 +68,9 @@ namespace Janus.Windows.Common
         ControlScrolling,
         HorizontalScroll,
         VerticalScroll,
-        NativeXmlLayouts
+        NativeXmlLayouts,
+        // The features Schedule (001) answers for in its IJanusControl.Supports.
+        NativeFormatting, NativeLayoutPersistence, NativeItemsPersistence, ColumnAutoResize, SortOnGroups, GridEXVisualStyle, RowSelectorAsComboBox, RowSelectorAsCheckBox
     }
 
 	/// <summary>

@@ -37,7 +37,9 @@ namespace Janus.Windows.Common
 		FilterCondition,
 		// The features TimeLine (009) answers for in its IJanusFieldOwner.Supports.
 		DropDownCalendars,
-		MultipleSortKeys
+		MultipleSortKeys,
+		// The features Schedule (001) answers for in its IJanusFieldOwner.Supports.
+		Filtering, Formatting, FormatStyles
 	}
 
 	/// <summary>

@@ -42,7 +42,9 @@ namespace Janus.Windows.Common
         Alpha,
         BackColor,
         ForeColor,
-        ForeColorAlphaMode
+        ForeColorAlphaMode,
+        // The feature Schedule's format style (001) answers for in its Supports.
+        BackColorAlpha
 	}
 
 	/// <summary>

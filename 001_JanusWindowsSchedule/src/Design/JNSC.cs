@@ -124,7 +124,7 @@ namespace Janus.Windows.Schedule.Design
 		private void NewField()
 		{
 			ScheduleField obj = new ScheduleField();
-			obj.Collection = (ScheduleFieldCollection)Collection;
+			obj.collection = (ScheduleFieldCollection)Collection;
 			obj.Key = GetUniqueKey(typeof(ScheduleField), "Field", 1);
 			NewObject(obj);
 		}
@@ -140,7 +140,7 @@ namespace Janus.Windows.Schedule.Design
 		private void NewWorkingDaysException()
 		{
 			WorkingHourException obj = new WorkingHourException();
-			obj.Collection = (WorkingHourExceptionCollection)Collection;
+			obj.m_collection = (WorkingHourExceptionCollection)Collection;
             obj.Key = GetUniqueKey(typeof(WorkingHourException), "WorkingDayException", 1);
 			NewObject(obj);
 		}
