@@ -590,8 +590,10 @@ AS
 SELECT * FROM tblLicense
 GO
 
+-- ActivateDatabase runs this again with @active alone when no row has the key; it then finds nothing.
 CREATE PROCEDURE usp_GetLicense_by_LicenseKey
-	@licenseKey varchar(100)
+	@licenseKey varchar(100) = NULL,
+	@active bit = NULL
 AS
 SELECT * FROM tblLicense WHERE RTRIM(licenseKey) = RTRIM(@licenseKey)
 GO
