@@ -299,7 +299,7 @@ namespace Janus.Windows.Schedule
                 {
                     this.backgroundImageDrawMode = value;
                     // Only the aac region is repainted.
-                    this.Invalidate(aac);                 
+                    this.Invalidate(ClientRectangle);                 
                 }        	    
             }
         }        
@@ -551,7 +551,7 @@ namespace Janus.Windows.Schedule
                {
                	firstDayOfWeek = value;
                	// Both aai and aah take the new value.
-               	aah = value;
+               	actualFirstDayOfWeek = value;
                 UpdateLayout();
                }
             }
@@ -986,7 +986,7 @@ namespace Janus.Windows.Schedule
                     // columns starting at acq.
                     if(element != null && (element.Index < firstColumn || element.Index > firstColumn + firstColumn - 1))
                     {                        
-                        HBar.Value = element.Index;
+                        horizontalScroll.Value = element.Index;
                     }
                     
                 }
@@ -1071,7 +1071,7 @@ namespace Janus.Windows.Schedule
                   // ProposedValue.
                   draggedAppointment.startTime = dragStartTime;
                   draggedAppointment.endTime = dragEndTime;
-                  draggedAppointment.duration = aaz;
+                  draggedAppointment.duration = dragEndTime.Subtract(dragStartTime);
                   bool cancel = false;
                   if(type == AppointmentChange.StartTime)
                   {

@@ -536,7 +536,7 @@ namespace Janus.Windows.Schedule
 				{
 					text = item.Appointment.Text;
 				}
-				a(new JNSAC(this, item.Appointment, xy));
+				a(new JNSAC(this, item.Appointment, useDefaultMenu));
 				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
 					headerControl.Controls.Add(appointmentEditor);
@@ -717,7 +717,7 @@ namespace Janus.Windows.Schedule
 
 		internal bool a(ThemedArea area)
 		{
-			if (afg && (ThemedAreas & area) != 0)
+			if (AllowVisualStyles && (ThemedAreas & area) != 0)
 			{
 				return true;
 			}
@@ -1112,7 +1112,7 @@ namespace Janus.Windows.Schedule
 					{
 						// DayColumns comes from integer division, so the result is truncated. For
 						// example, (500 - (54 - 4)) / 90 gives 5.
-						DayColumns = (i() - (dayAreaLeft - 4)) / lastGuideSpacing;
+						DayColumns = (GetClientRight() - (dayAreaLeft - 4)) / lastGuideSpacing;
 					}
 					JNSAD.a(this, allowDrop);
 					Invalidate(true);
@@ -1122,7 +1122,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (acv && dayColumns.Count > 1 && view == ScheduleView.DayView && selectedAppointments.Count == 0)
+				if (allowDayResize && dayColumns.Count > 1 && view == ScheduleView.DayView && selectedAppointments.Count == 0)
 				{
 					System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 					if (GetAppointmentAt(e.X, e.Y) == null)
@@ -1145,10 +1145,10 @@ namespace Janus.Windows.Schedule
 				a((Cursor)null);
 				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
 				{
-					JNSAJ header = this.e(point.X, point.Y);
+					JNSAJ header = this.GetHeaderFromPoint(point.X, point.Y);
 					a(header);
 				}
-				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !acd)
+				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !selectingRange)
 				{
 					if (!editing && dragEntered)
 					{
@@ -1292,7 +1292,7 @@ namespace Janus.Windows.Schedule
 			{
 				bounds.Height = Height - ownerHeaderBounds.Height;
 				bounds.Height -= bounds.Height % rowHeight;
-				bounds.Height += gv * 2;
+				bounds.Height += listBorder * 2;
 				((ScrollableBase)ownerDropDown).a(true);
 				int num = bounds.Height / rowHeight;
 				ownerDropDown.SetVScrollValues(0, visibleOwners.Count - 1, num, 0);

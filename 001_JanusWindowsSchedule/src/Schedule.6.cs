@@ -31,7 +31,7 @@ namespace Janus.Windows.Schedule
             if (e.Button == MouseButtons.Left)
             {
                 this.LeftButtonDown = true;
-                this.KeepEditor = true;
+                this.keepEditor = true;
             }
             else
             {
@@ -243,10 +243,10 @@ namespace Janus.Windows.Schedule
             ScheduleFormatStyle scheduleFormatStyle = null;
             if (this.view == ScheduleView.MonthView)
             {
-                scheduleFormatStyle = new ScheduleFormatStyle(this.monthFormatStyle);
+                scheduleFormatStyle = new ScheduleFormatStyle(this.monthDaysFormatStyle);
                 if (calendarItem.GetDate().Month % 2 == 0)
                 {
-                    scheduleFormatStyle = scheduleFormatStyle.Intersect(this.alternateMonthFormatStyle);
+                    scheduleFormatStyle = scheduleFormatStyle.Intersect(this.alternatingMonthDaysFormatStyle);
                 }
                 if (calendarItem.GetFormatStyle() != null)
                 {
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private void UpdateDates()
         {
-            if (this.isInitializing)
+            if (this.initializing)
             {
                 this.SetPendingDate(this.currentDate);
                 return;

@@ -381,7 +381,7 @@ namespace Janus.Windows.Schedule
             {
                 case ListChangedType.ItemDeleted:
                     // Deletions are ignored while acr is false.
-                    if (!acr)
+                    if (!handleListRemove)
                         return;
 
                     DeleteBindingItem(ev.NewIndex);
@@ -492,7 +492,7 @@ namespace Janus.Windows.Schedule
             if (N())
                 c(newDataSource == null);
 
-            if (xx)
+            if (bindingSuspended)
             {
                 // we're currently suspended, so just update the fields and exit.
                 dataMember = newBindingMemberInfo;
