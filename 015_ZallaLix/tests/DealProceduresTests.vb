@@ -99,6 +99,32 @@ Public Class DealProceduresTests
     End Sub
 
     <Fact>
+    Public Sub BrokerageDealIsReadWholeWithBidNotesAndScheduleAndDeleted()
+        Dim da As New SYSATRADealBrokerage(Company, App)
+        Dim deal As clsDealBrokerage = NewBrokerage(NewProperty("Note House"), "Note House sale")
+        Dim bid As New clsDealBrokerageBid
+        bid.MarkToSave = True
+        bid.DealBrokerageBidPrice = "300000"
+        bid.DealBrokerageBidLatestNote.Note = "Cash buyer"
+        bid.DealBrokerageBidLatestNote.NoteTableUC_FK = CStr(CInt(FenriLio.Enums.eTables.eBidTable))
+        deal.DealBrokerageBidCollection.Add(bid)
+        Dim closing As New clsDealProcSchedule
+        closing.DealProcScheduleEvent = "Closing"
+        closing.DealProcScheduleDate = "2027-03-01"
+        closing.MarkToSave = True
+        deal.DealProcScheduleCollection.Add(closing)
+        da.SaveDealBrokerage(deal)
+
+        Dim back As clsDealBrokerage = da.GetDealBrokerage(CLng(deal.DealBrokerageUC))
+        Assert.Equal("Note House sale", back.DealName)
+        Assert.Equal("Cash buyer", back.DealBrokerageBidCollection(0).DealBrokerageBidLatestNote.Note)
+        Assert.Equal("Closing", back.DealProcScheduleCollection(0).DealProcScheduleEvent)
+
+        da.DeleteDealBrokerage(CLng(deal.DealBrokerageUC))
+        Assert.Equal(0, (New SYSATRADealProcSchedule(Company, App)).GetDealProcScheduleCollection(CLng(deal.DealBrokerageUC), FenriLio.Enums.eDealTypes.eBrokerageDeal).Count)
+    End Sub
+
+    <Fact>
     Public Sub DealsListHoldsPrivateUnapprovedArchivedAndOtherTeamsDealsBack()
         Dim agent As Long = ContactProceduresTests.NewContact("Agent, Al")
         Dim da As New SYSATRADealBrokerage(Company, App)

@@ -219,7 +219,8 @@ GO
 -- (DocumentRelatedItem) and its file extension (DocExt). Deleted documents never. Contact documents only with
 -- @HasContactRight, property documents only with @HasPropertyRight; without @CanApprove a document on an unapproved
 -- deal only when one of @ABookUCs is its salesperson. The name and description filters match parts of the
--- contact's name (contact documents), the property's name (property documents) and the description.
+-- contact's name (contact documents), the property's name (property documents) and the description; blank
+-- or NULL ones do not filter.
 -- @TeamString: the teams of the contact, property or deal; 0 lets all through. @UserIDs is taken and does not filter.
 CREATE PROCEDURE usp_GetDocuments
 	@DocumentUC int = 0,
@@ -255,9 +256,9 @@ WHERE ISNULL(D.DocumentDeleted, 0) = 0
 	AND (D.DocumentTableUC_FK <> 3 OR ISNULL(@CanApprove, 0) = 1 OR ISNULL(DL.ApprovalStatus, 3) = 3
 		OR EXISTS (SELECT * FROM tblDealRelatedSalespeople DS WHERE DS.DealRelatedSalespeopleDealUC_FK = DL.DealUC
 			AND CHARINDEX(',' + CAST(DS.DealRelatedSalespeopleABookUniqueCode_FK AS varchar(20)) + ',', ',' + @ABookUCs + ',') > 0))
-	AND (@PropertyName IS NULL OR (D.DocumentTableUC_FK = 2 AND P.PropertyFileAsName LIKE '%' + @PropertyName + '%'))
-	AND (@ContactName IS NULL OR (D.DocumentTableUC_FK = 1 AND AB.ABookFileAs LIKE '%' + @ContactName + '%'))
-	AND (@DocumentDescription IS NULL OR D.DocumentDescription LIKE '%' + @DocumentDescription + '%')
+	AND (ISNULL(@PropertyName, '') = '' OR (D.DocumentTableUC_FK = 2 AND P.PropertyFileAsName LIKE '%' + @PropertyName + '%'))
+	AND (ISNULL(@ContactName, '') = '' OR (D.DocumentTableUC_FK = 1 AND AB.ABookFileAs LIKE '%' + @ContactName + '%'))
+	AND (ISNULL(@DocumentDescription, '') = '' OR D.DocumentDescription LIKE '%' + @DocumentDescription + '%')
 	AND (CHARINDEX(',0,', ',' + @TeamString + ',') > 0
 		OR (D.DocumentTableUC_FK = 1 AND EXISTS (SELECT * FROM tblABookRelatedTeam T WHERE T.ABookUniqueCode_FK = D.DocumentRecordUC_FK
 			AND CHARINDEX(',' + CAST(T.TeamUC_FK AS varchar(20)) + ',', ',' + @TeamString + ',') > 0))
