@@ -254,47 +254,66 @@ namespace Janus.Windows.ButtonBar
 		#endregion
 		#region Methods
 
+		/// <summary>
+		/// The settings the scroll buttons are made with: a vertical bar of Light3D groups with
+		/// dark headers.
+		/// </summary>
+		private void InitializeDefaults()
+		{
+			this.orientation = ButtonBarOrientation.Vertical;
+			this.groupAppearance = GroupAppearance.Light3D;
+			this.headerBackColor = SystemColors.ControlDark;
+		}
+
+		/// <summary>
+		/// Ends the scroll step under way: what it moved is painted before the next step starts.
+		/// </summary>
+		private void EndScroll(object sender, EventArgs e)
+		{
+			this.Update();
+		}
+
 		#region ScrollTimer_Tick
 
 		/// <summary>
 		/// The timer serves two purposes. While a scroll is in progress each tick ends the current
 		/// step and starts the next one in the same direction. Otherwise, when the pointer is over
-		/// an enabled group (onH), the tick opens that group.
+		/// an enabled group (groupSwitchPending), the tick opens that group.
 		/// </summary>
 		private void ScrollTimer_Tick(object sender, EventArgs e)
 		{
-			if (scroll) {
+			if (autoScrolling) {
 				this.EndScroll(null, null);
-				if (this.upScroll) {
+				if (this.autoScrollingUp) {
 					this.UpScroll();
-				} else if (this.downScroll) {
+				} else if (this.autoScrollingDown) {
 					this.Updationgroups();
 				}				
 			} else {			   
-				if ((onH) &&(this.group.Enabled))
+				if ((groupSwitchPending) &&(this.dragTargetGroup.Enabled))
 				{
 					this.timer.Start();
 					this.firstVisibleItem = null;
 					this.SelectedItem = null;
 					// The group is fully initialized only on the first open, with a non-empty
-					// group area and no scroll under way. In every other case it is just made the
+					// group area and no unfold effect. In every other case it is just made the
 					// selected group.
-					if (!initCalled
+					if (!hasContainerGroups
 						&&this.clientArea.Height>0
 						&&this.clientArea.Width>0
-						&&this.onScroll == OnScroll.None)
-						this.InitializeGroup(this.group);
+						&&this.unfoldEffect == UnfoldEffect.None)
+						this.InitializeGroup(this.dragTargetGroup);
 					else
-						this.SelectedGroup = this.group;
+						this.SelectedGroup = this.dragTargetGroup;
 					this.Update();
 					this.timer.Stop();
 					this.timer.Dispose();
 
 					// The hover state is reset so the next tick does not open the same group
 					// again; -1 marks no pending index.
-					this.onH = false;
-					this.group = null;
-					this.indexTemp = -1;			
+					this.groupSwitchPending = false;
+					this.dragTargetGroup = null;
+					this.dropButtonIndex = -1;			
 					this.timer.Stop();
 					this.timer.Dispose();
 				}
@@ -666,20 +685,24 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private void FreeBitmaps()
 		{	
-			// Color creation runs on every call, even when there are no bitmaps to free.
-			vs2003Colors.CreateColors();
-
-			if(currentBitmap!=null) 
+			// The theme colours are read anew on next use, even when there are no bitmaps to free.
+			if (scrollHelper != null)
 			{
-				currentBitmap.Dispose();
+				scrollHelper.DisposePens();
+				scrollHelper = null;
+			}
+
+			if(backBuffer!=null) 
+			{
+				backBuffer.Dispose();
 				// Fields are set to null so that a later call does not dispose the same bitmap
 				// twice.
-				currentBitmap = null;
+				backBuffer = null;
 			}
-			if(background1!=null) 
+			if(itemBuffer!=null) 
 			{
-				background1.Dispose();
-				background1 = null;
+				itemBuffer.Dispose();
+				itemBuffer = null;
 			}
 			if(bitmapControl != null)
 			{

@@ -46,7 +46,7 @@ namespace Janus.Windows.ButtonBar
 					}
 
 					Invalidate( this.clientArea );
-					allGroups_CollectionChanged();
+					this.a(false);
 					// pimItem was looked up before the shift. Horizontally the item is instead
 					// found one pixel inside the top-left corner of clientArea, after the shift.
 					if( this.firstVisibleItem.Index < iterItem.Index )
@@ -1001,7 +1001,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
-							AddContainers( iter );
+							f( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
 						if( grp.bar == null )
 						{
@@ -1044,7 +1044,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
-							AddContainers( iter );
+							f( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
                         if (grp.bar == null)
                         {

@@ -79,7 +79,7 @@ namespace Janus.Windows.ButtonBar
 							clientArea.Height = workArea.Height;
 							clientArea.Y = top;
 
-							this.a(graphics, style);
+							this.ArrangeGroups(graphics, style);
 
 							break;
 						}
@@ -493,14 +493,14 @@ namespace Janus.Windows.ButtonBar
 							}
 
 							// Same rule as the horizontal loop: break after the selected group
-							// unless it is last, and leave later groups to b(graphics, baseStyle).
+							// unless it is last, and leave later groups to ArrangeGroupsVertical(graphics, baseStyle).
 							if (group.Selected && group.Index != (this.groups.Count - 1))
 							{
 								this.clientArea.X = this.workArea.Left;
 								this.clientArea.Width = this.workArea.Width;
 								this.clientArea.Y = group.Bounds.Bottom;
 
-								this.b(graphics, baseStyle);
+								this.ArrangeGroupsVertical(graphics, baseStyle);
 
 								top += groupHeight;
 
@@ -1433,6 +1433,28 @@ namespace Janus.Windows.ButtonBar
 				{
 					this.dropLinePosition = position;
 					this.b(graphics, this.dropLinePosition, false);
+				}
+			}
+		}
+
+		/// <summary>
+		/// Draws the drop line at position in the drop line colour: across clientArea (from
+		/// dropLineStart to dropLineEnd when they are set) at that height, or, when vertical, down
+		/// clientArea at that x.
+		/// </summary>
+		private void b(System.Drawing.Graphics graphics, int position, bool vertical)
+		{
+			using (System.Drawing.Pen pen = new System.Drawing.Pen(this.customDropLineColor, 2))
+			{
+				if (vertical)
+				{
+					graphics.DrawLine(pen, position, this.clientArea.Top + 2, position, this.clientArea.Bottom - 2);
+				}
+				else
+				{
+					int start = this.dropLineStart != 0 ? this.dropLineStart : this.clientArea.Left + 3;
+					int end = this.dropLineEnd != 0 ? this.dropLineEnd : this.clientArea.Right - 3;
+					graphics.DrawLine(pen, start, position, end, position);
 				}
 			}
 		}

@@ -757,6 +757,14 @@ namespace Janus.Windows.ButtonBar
 			return false;
 		}
 
+		/// <summary>
+		/// The rename box lost the focus: the new text is taken.
+		/// </summary>
+		private void txtItem_Leave(object sender, EventArgs e)
+		{
+			u();
+		}
+
 		protected override Boolean ProcessDialogKey(Keys key)
 		{
 			if (Keys.Enter == key)

@@ -843,7 +843,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				if (!groupsBackgroundPainted)
 				{
-					d(grfx, activeGroup, ControlAreaStyle);
+					ArrangeGroup(grfx, activeGroup, ControlAreaStyle);
 					groupsBackgroundPainted = true;
 				}
 				// The items area is painted only for a selected group that is not a Container.

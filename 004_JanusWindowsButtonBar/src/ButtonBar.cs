@@ -223,6 +223,9 @@ namespace Janus.Windows.ButtonBar
 		private bool enableThemes = true;
 		private float defaultBlend;
 		private bool isSelectingGroup;
+		private ButtonBarItem previousSelItem;
+		private Rectangle previousSelRect;
+		private Hashtable bitmapControl;
 
 		// The keys under which the events keep their handlers in Events.
 		private static readonly object SelectingGroupEvent = new object();
