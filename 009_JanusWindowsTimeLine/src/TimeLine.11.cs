@@ -72,7 +72,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (tlfsToMerge.Enabled)
 							{
-								if (tlfsToMerge.IsMatchFor(currentItem))
+								if (tlfsToMerge.IsValid(currentItem))
 								{
 
 									if (tlfsToMerge.ImageIndex != -1)
@@ -139,7 +139,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (tlfsToMerge.Enabled)
 							{
-								if (tlfsToMerge.IsMatchFor(currentItem))
+								if (tlfsToMerge.IsValid(currentItem))
 								{
 									if (tlfsToMerge.ImageIndex != -1)
 									{
@@ -250,7 +250,7 @@ namespace Janus.Windows.TimeLine
 			}
 			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.proposedLayoutRectangle);
 			Brush backgroundColorBrush = tlfsItem.GetBackColorBrush(rItemBounds);
-			Brush foreColorBrush = tlfsItem.GetForeColor(this.ForeColor);
+			Brush foreColorBrush = tlfsItem.GetForeColorBrush(this.ForeColor);
 
 			if (backgroundColorBrush != null)
 			{
@@ -315,7 +315,7 @@ namespace Janus.Windows.TimeLine
 					{
 
 						g.DrawString(caption,
-							tlfsItem.GetFont(Font),
+							tlfsItem.GetStyleFont(Font),
 							foreColorBrush,
 							defaultItemLocation,
 							stringFormat);
@@ -1304,9 +1304,9 @@ namespace Janus.Windows.TimeLine
 				mergedBackColor.Width -= (imageSize.Width + 8);
 			}
 
-			Font effectiveFont = defaultRowHeaderStyle.GetFont(Font);
+			Font effectiveFont = defaultRowHeaderStyle.GetStyleFont(Font);
 
-			Brush foreColorBrush = defaultRowHeaderStyle.GetForeColor(this.ForeColor);
+			Brush foreColorBrush = defaultRowHeaderStyle.GetForeColorBrush(this.ForeColor);
 
 			string groupCaption = baseRow.GroupCaption;
 

@@ -648,7 +648,7 @@ namespace Janus.Windows.TimeLine
             {
                 if (FilterConditionApplied != null)
                 {
-                    if (FilterConditionApplied.IsValidForTimeLine(item))
+                    if (FilterConditionApplied.match(item))
                     {
                         this.items.BindingAddNew(item);
                     }

@@ -513,7 +513,7 @@ namespace Janus.Windows.TimeLine
             // When a filter condition is set, it decides the result alone, and Field, the operator
             // and the values are ignored.
             if (innerFilterCondition != null)
-                return innerFilterCondition.IsValidForTimeLine(item);
+                return innerFilterCondition.match(item);
 
 
             if (itemDataRow == null || this.Field == null)
