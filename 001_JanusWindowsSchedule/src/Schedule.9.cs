@@ -1269,7 +1269,7 @@ namespace Janus.Windows.Schedule
 						// exists, but FilterApplied is raised either way.
 						if (this.listManager != null)
 						{
-							this.ApplyFilter();
+							this.ResolveResolution();
 						}
 
 						this.OnFilterApplied(System.EventArgs.Empty);

@@ -556,6 +556,64 @@ namespace Janus.Windows.Schedule
 				writer.AddValue("View", this.View);
 		}
 
+		/// <summary>Makes the owner before the current one current; false when there is none.</summary>
+		internal bool SelectPreviousOwner()
+		{
+			ScheduleAppointmentOwner current = this.CurrentOwner;
+			int index = current == null ? -1 : this.owners.IndexOf(current);
+			if (index <= 0)
+				return false;
+			this.CurrentOwner = this.owners[index - 1];
+			return true;
+		}
+
+		/// <summary>The working-hour layout of the day view is made again.</summary>
+		internal void RefreshHours()
+		{
+			this.hourLayoutInvalid = true;
+			this.Invalidate();
+		}
+
+		/// <summary>The look of the appointments changed: the view is laid out again.</summary>
+		internal void RecreateScheduleTable()
+		{
+			this.SetLayoutChanged();
+		}
+
+		internal Brush GetForeBrush(ScheduleFormatStyle style)
+		{
+			return style.GetForeBrush(this.ForeColor);
+		}
+
+		/// <summary>The Schedule's index of appointments by day.</summary>
+		internal JNSZ AppointmentEntries
+		{
+			get { return this.dayEntries; }
+		}
+
+		/// <summary>The occurrences of recurring appointments among the shown appointments.</summary>
+		internal ArrayList VisibleOccurrences
+		{
+			get
+			{
+				ArrayList occurrences = new ArrayList();
+				foreach (ScheduleAppointment appointment in this.VisibleAppointments)
+					if (appointment.RecurrenceState == RecurrenceState.Occurrence)
+						occurrences.Add(appointment);
+				return occurrences;
+			}
+		}
+
+		internal ArrayList DisplayedAppointments
+		{
+			get { return this.VisibleAppointments; }
+		}
+
+		internal DayColumn GetScheduleDay(DateTime date)
+		{
+			return this.GetDayColumn(date);
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{

@@ -2092,7 +2092,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 
-				JNSY sdp = schedule.AppointmentEntries.GetEntryForDate(day.GetDate(), day.GetDate());
+				JNSY sdp = schedule.AppointmentEntries[day.GetDate()];
 				if(sdp != null)
 					appsList = sdp._Apps;
 				else

@@ -126,7 +126,7 @@ namespace Janus.Windows.Schedule
 				}				
 				// List view items are rebuilt from the new owner collection, because it has just
 				// replaced the previous one.
-				this.InitListViewItems(true);
+				this.RefreshOwners(true);
 			}
 
 			// Stored filters are read before the filter condition so that the fallback below
@@ -151,7 +151,7 @@ namespace Janus.Windows.Schedule
 					// condition is being filled.
 					this.filterCondition.FilterCondition.owner = this;
 					propertyValue.DeserializeObject((ScheduleFilterCondition)this.filterCondition);
-					FilterConditionChanged();
+					ResolveResolution();
 				}
 				else
 				{
