@@ -89,9 +89,9 @@ namespace Janus.Windows.TimeLine
 			}
 
 			// The current layout is chosen only after every layout is loaded and owned. If several
-			// are flagged IsCurrent, the last one in the list wins.
+			// are flagged IsCurrentLayout, the last one in the list wins.
 			foreach (TimeLineLayout layout in this)
-				if (layout.IsCurrent)
+				if (layout.IsCurrentLayout)
 					this.GetOwner().CurrentLayout = layout;
 		}
 
