@@ -40,7 +40,7 @@ namespace Janus.Windows.Schedule
 						this.minuteInterval = 60 / (int)value;
 						this.AlignRangeToInterval();
 						this.interval = value;
-						this.an();
+						this.RefreshHours();
 						this.f(null);
 						// The first visible time goes through b() so that it fits the new slot
 						// size.
@@ -366,7 +366,7 @@ namespace Janus.Windows.Schedule
 					if (this.firstColumn < 0)
 						this.firstColumn = 0;
 
-					an();
+					RefreshHours();
 					OnScroll(EventArgs.Empty);
 					return;
 
@@ -452,7 +452,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (sa.DataRow != null)
 					{
-						if (this.ag())
+						if (this.GroupsByOwner())
 						{
 							// akc is switched to the target owner while a() runs. It is then
 							// restored and the owner is set through the Owner property.
@@ -506,7 +506,7 @@ namespace Janus.Windows.Schedule
 				if (this.maxAllDayRows != value)
 				{
 					this.maxAllDayRows = value;
-					an();
+					RefreshHours();
 				}
 			}
 		}
@@ -580,11 +580,11 @@ namespace Janus.Windows.Schedule
 					}
 					if (this.view == ScheduleView.MonthView)
 					{
-						this.s();
+						this.NotifyAppointmentsChanged();
 					}
 					else
 					{
-						this.q();
+						this.NotifyAppointmentsChanged();
 					}
 				}
 			}
@@ -604,11 +604,11 @@ namespace Janus.Windows.Schedule
 					}
 					if (this.view == ScheduleView.MonthView)
 					{
-						this.s();
+						this.NotifyAppointmentsChanged();
 					}
 					else
 					{
-						this.q();
+						this.NotifyAppointmentsChanged();
 					}
 				}
 			}
@@ -620,7 +620,7 @@ namespace Janus.Windows.Schedule
 		private void SetDateOrParentIndex(DateTime time, ScheduleAppointmentOwner cs)
 		{
 			DateTime currentTime = time;
-			if (!this.ag())
+			if (!this.GroupsByOwner())
 			{
 				// Without owners, appointments move only when the day changes. With owners, they
 				// also move when abp's owner differs from the target.
@@ -646,7 +646,7 @@ namespace Janus.Windows.Schedule
 		private void SetOwner(Point point)
 		{
 			point = this.headerControl.PointToClient(point);
-			if (!this.ag())
+			if (!this.GroupsByOwner())
 			{
 				foreach (DayColumn sda in this.headerControl.tq)
 				{
@@ -929,11 +929,11 @@ namespace Janus.Windows.Schedule
 							}
 							else if (this.view == ScheduleView.WeekView)
 							{
-								this.q();
+								this.NotifyAppointmentsChanged();
 							}
 							else
 							{
-								this.s();
+								this.NotifyAppointmentsChanged();
 							}
 							AppointmentRenderer sb = this.a(sa);
 							if (sb != null)
@@ -955,7 +955,7 @@ namespace Janus.Windows.Schedule
 			int timerInterval = 50;
 			if (this.view != ScheduleView.DayView)
 			{
-				if (this.showOwnersHeader && this.ag() && (this.allowAppointmentDrag & AllowAppointmentDrag.OwnerChange) != 0
+				if (this.showOwnersHeader && this.GroupsByOwner() && (this.allowAppointmentDrag & AllowAppointmentDrag.OwnerChange) != 0
 					&& this.ownerHeaderBounds.Contains(positionToCheck))
 				{
 					isNeedToScroll = true;
@@ -1191,7 +1191,7 @@ namespace Janus.Windows.Schedule
 					TimeSpan NewTimeSpan = new TimeSpan(0, this.minuteInterval, 0);
 					if (this.dragType == DragType.ResizeLeft)
 					{
-						if (this.ag() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
+						if (this.GroupsByOwner() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
 						{
 							return;
 						}
@@ -1215,7 +1215,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (this.dragType == DragType.ResizeRight)
 					{
-						if (this.ag() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
+						if (this.GroupsByOwner() && csa != null && !csa.IsValueEqual(this.draggedAppointment.Owner))
 						{
 							return;
 						}
@@ -1243,7 +1243,7 @@ namespace Janus.Windows.Schedule
 					{
 						dt = dt.Add(this.dragOffset);
 						object sii = null;
-						if (this.ag())
+						if (this.GroupsByOwner())
 						{
 							sii = this.c(point.X, point.Y).Value;
 						}
@@ -1254,7 +1254,7 @@ namespace Janus.Windows.Schedule
 							this.dragDate = this.dragDate.Add(span);
 							foreach (ScheduleAppointment sa in this.selectedAppointments)
 							{
-								if (this.ag())
+								if (this.GroupsByOwner())
 								{
 									sa.Owner = sii;
 								}

@@ -27,7 +27,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				if (keyData == Keys.F4 && ag() && showOwnersHeader && view != ScheduleView.DayView)
+				if (keyData == Keys.F4 && GroupsByOwner() && showOwnersHeader && view != ScheduleView.DayView)
 				{
 					aH();
 					return true;
@@ -48,7 +48,7 @@ namespace Janus.Windows.Schedule
 						{
 							firstVisibleRow++;
 						}
-						g(num);
+						SetVerticalScrollValue(num);
 						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
@@ -67,7 +67,7 @@ namespace Janus.Windows.Schedule
 						{
 							firstVisibleRow--;
 						}
-						g(num2);
+						SetVerticalScrollValue(num2);
 						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
@@ -394,7 +394,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private ScheduleAppointmentOwner c(int x, int y)
 		{
-			if (!ag())
+			if (!GroupsByOwner())
 			{
 				return null;
 			}
@@ -668,7 +668,7 @@ namespace Janus.Windows.Schedule
 					{
 						selectedAppointments.RemoveAllSilent();
 					}
-					else if (ag() && CurrentOwner != null && !CurrentOwner.IsValueEqual(appointment.Owner))
+					else if (GroupsByOwner() && CurrentOwner != null && !CurrentOwner.IsValueEqual(appointment.Owner))
 					{
 						selectedAppointments.RemoveAllSilent();
 					}
@@ -681,11 +681,11 @@ namespace Janus.Windows.Schedule
 					{
 						selectedAppointments.RemoveAllSilent();
 						currentAppointment = appointment;
-						m(appointment);
+						SelectAppointment(appointment);
 					}
 					else
 					{
-						ArrayList arrayList = (ag() ? appointments.GetAppointmentsBetween(currentAppointment, appointment, CurrentOwner.Value) : appointments.GetAppointmentsBetween(currentAppointment, appointment));
+						ArrayList arrayList = (GroupsByOwner() ? appointments.GetAppointmentsBetween(currentAppointment, appointment, CurrentOwner.Value) : appointments.GetAppointmentsBetween(currentAppointment, appointment));
 						// abt is kept across aez.a() so that the Shift anchor survives the
 						// clearing of the selection.
 						ScheduleAppointment scheduleAppointment = currentAppointment;
@@ -695,7 +695,7 @@ namespace Janus.Windows.Schedule
 						{
 							foreach (ScheduleAppointment item in arrayList)
 							{
-								m(item);
+								SelectAppointment(item);
 							}
 						}
 					}
@@ -707,7 +707,7 @@ namespace Janus.Windows.Schedule
 						selectedAppointments.RemoveAllSilent();
 					}
 					currentAppointment = appointment;
-					m(appointment);
+					SelectAppointment(appointment);
 				}
 			}
 			catch
@@ -794,14 +794,14 @@ namespace Janus.Windows.Schedule
 					firstVisibleTime = value;
 					aci = null;
 					hourScrollPosition = -1;
-					an();
+					RefreshHours();
 				}
 				else
 				{
 					firstVisibleTime = value;
 					aci = null;
 					hourScrollPosition = -1;
-					an();
+					RefreshHours();
 				}
 			}
 		}
@@ -893,7 +893,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		private void A()
 		{
-			if (ag())
+			if (GroupsByOwner())
 			{
 				Invalidate();
 				return;
@@ -1249,14 +1249,14 @@ namespace Janus.Windows.Schedule
 				}
 				if (delta < 0)
 				{
-					if (h())
+					if (CanScrollVertically())
 					{
-						g(firstVisibleRow + 1);
+						SetVerticalScrollValue(firstVisibleRow + 1);
 					}
 				}
-				else if (delta > 0 && h())
+				else if (delta > 0 && CanScrollVertically())
 				{
-					g(firstVisibleRow - 1);
+					SetVerticalScrollValue(firstVisibleRow - 1);
 				}
 			}
 			else if (ownerDropDown != null)
@@ -1349,11 +1349,11 @@ namespace Janus.Windows.Schedule
 					}
 					else if (view == ScheduleView.WeekView)
 					{
-						q();
+						NotifyAppointmentsChanged();
 					}
 					else if (view == ScheduleView.MonthView)
 					{
-						s();
+						NotifyAppointmentsChanged();
 					}
 					jNSS = a(appointment);
 				}

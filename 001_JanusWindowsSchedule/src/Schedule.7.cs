@@ -350,7 +350,7 @@ namespace Janus.Windows.Schedule
                         appointments.DetachAll();
                         allAppointments.DetachAll();
                         dataBinding = true;
-                        X();
+                        RefreshData();
                         dataBinding = false;
                     }
                 }
@@ -363,7 +363,7 @@ namespace Janus.Windows.Schedule
 
                     // aat is raised only for the duration of X().
                     dataBinding = true;
-                    X();
+                    RefreshData();
                     dataBinding = false;
                 }
             }
@@ -420,7 +420,7 @@ namespace Janus.Windows.Schedule
                 // Resets all
                 case ListChangedType.Reset:
                     dataBinding = true;
-                    X();
+                    RefreshData();
                     dataBinding = false;
                     break;
             }

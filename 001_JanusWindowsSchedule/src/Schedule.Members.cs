@@ -614,6 +614,18 @@ namespace Janus.Windows.Schedule
 			return this.GetDayColumn(date);
 		}
 
+		/// <summary>True when the appointment passes the applied filter (or there is none).</summary>
+		internal bool IsAppointmentVisible(ScheduleAppointment appointment)
+		{
+			return this.FilterConditionApplied == null || this.FilterConditionApplied.Execute(appointment);
+		}
+
+		/// <summary>True when the view can be scrolled up and down.</summary>
+		internal bool CanScrollVertically()
+		{
+			return this.verticalScroll.Visible && this.verticalScroll.Enabled;
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{

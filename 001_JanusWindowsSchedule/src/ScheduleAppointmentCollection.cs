@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule
 				this.NotifyEdit(appointment, EditType.Remove);
 				if (notifySchedule)
 				{
-					schedule.v(appointment);
+					schedule.FireAppointmentRemoved(appointment);
 				}
 			}
 		}
@@ -309,7 +309,7 @@ namespace Janus.Windows.Schedule
 				{
 					appointment.dataRowIndex = index;
 				}
-				schedule.u(appointment);
+				schedule.FireAppointmentAdded(appointment);
 				JNSR jnsr = new JNSR();
 				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, jnsr, 0), appointment);
 			}
@@ -396,7 +396,7 @@ namespace Janus.Windows.Schedule
 					// exactly at the start also counts.
 					if (scheduleappointment.StartTime.Date <= daterange.End && ((scheduleappointment.EndTime > daterange.Start || (scheduleappointment.EndTime == daterange.Start && scheduleappointment.Duration == TimeSpan.Zero))))
 					{
-						if (schedule.aad)
+						if (schedule.multiOwner)
 						{
 							scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
 							if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
@@ -423,15 +423,15 @@ namespace Janus.Windows.Schedule
 					{
 						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
 						{
-							if (schedule.aad)
+							if (schedule.multiOwner)
 							{
 								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
-								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.j(scheduleappointment3))
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
 								}
 							}
-							else if (schedule != null && this.Schedule.j(scheduleappointment3))
+							else if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 							{
 								arraylist.Add(scheduleappointment3);
 							}
@@ -482,7 +482,7 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if ((scheduleappointment3.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(scheduleappointment3.Owner))) && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.j(scheduleappointment3))
+						if ((scheduleappointment3.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(scheduleappointment3.Owner))) && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 						{
 							arraylist.Add(scheduleappointment3);
 						}
@@ -597,13 +597,13 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (schedule.aad && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
+						if (schedule.multiOwner && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
 						{
 							scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
 							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
 							{
 								flag = true;
-								if (schedule != null && this.Schedule.j(scheduleappointment3))
+								if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
 								}
@@ -656,7 +656,7 @@ namespace Janus.Windows.Schedule
 					flag = true;
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.j(scheduleappointment3))
+						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 						{
 							arraylist.Add(scheduleappointment3);
 						}
@@ -692,7 +692,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime.Date <= daterange.End)
 				{
-					if (schedule.aad)
+					if (schedule.multiOwner)
 					{
 						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
 						if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
@@ -723,7 +723,7 @@ namespace Janus.Windows.Schedule
 							// This test looks at the recurring master's times, not the
 							// occurrence's. When it fails, the occurrence is still added, with
 							// only the j check applied.
-							if (scheduleappointment2.EndTime >= daterange.Start && scheduleappointment2.StartTime.Date <= daterange.End && schedule.aad)
+							if (scheduleappointment2.EndTime >= daterange.Start && scheduleappointment2.StartTime.Date <= daterange.End && schedule.multiOwner)
 							{
 								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
 								if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
@@ -731,7 +731,7 @@ namespace Janus.Windows.Schedule
 									continue;
 								}
 								flag = true;
-								if (!this.Schedule.j(scheduleappointment3))
+								if (!this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									continue;
 								}
@@ -739,7 +739,7 @@ namespace Janus.Windows.Schedule
 								continue;
 							}
 							flag = true;
-							if (schedule != null && this.Schedule.j(scheduleappointment3))
+							if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 							{
 								arraylist.Add(scheduleappointment3);
 							}
@@ -798,7 +798,7 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.j(scheduleappointment3))
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
 						{
 							arraylist.Add(scheduleappointment3);
 						}
@@ -821,7 +821,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
 				{
-					if (schedule.aad)
+					if (schedule.multiOwner)
 					{
 						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
 						if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
@@ -845,15 +845,15 @@ namespace Janus.Windows.Schedule
 					{
 						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime))
 						{
-							if (schedule.aad)
+							if (schedule.multiOwner)
 							{
 								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
-								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.j(scheduleappointment3))
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
 								}
 							}
-							else if (schedule != null && schedule.j(scheduleappointment3))
+							else if (schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
 							{
 								arraylist.Add(scheduleappointment3);
 							}
@@ -875,7 +875,7 @@ namespace Janus.Windows.Schedule
 		}
 		internal void NotifyAppointmentChanged(ScheduleAppointment scheduleappointment)
 		{
-			schedule.t(scheduleappointment);
+			schedule.RefreshOccurrenceLayout(scheduleappointment);
 		}
 		public void Clear()
 		{
@@ -913,7 +913,7 @@ namespace Janus.Windows.Schedule
 				items.Add(scheduleappointment);
 				if (notifySchedule)
 				{
-					schedule.u(scheduleappointment);
+					schedule.FireAppointmentAdded(scheduleappointment);
 				}
 				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
 			}
@@ -1041,7 +1041,7 @@ namespace Janus.Windows.Schedule
 				this.NotifyEdit(appointment, EditType.Add);
 				if (notifySchedule)
 				{
-					schedule.u(appointment);
+					schedule.FireAppointmentAdded(appointment);
 				}
 			}
 			else if (appointment.IsEditing)

@@ -209,7 +209,7 @@ namespace Janus.Windows.Schedule
 			if (this.Schedule != null)
 			{
 				this.Schedule.hourLayoutInvalid = true;
-				this.Schedule.an();
+				this.Schedule.RefreshHours();
 			}
 		}
 
@@ -430,7 +430,7 @@ namespace Janus.Windows.Schedule
 			if (this.Schedule != null)
 			{
 				this.Schedule.hourLayoutInvalid = true;			
-				this.Schedule.an();
+				this.Schedule.RefreshHours();
 			}
 		}
 
