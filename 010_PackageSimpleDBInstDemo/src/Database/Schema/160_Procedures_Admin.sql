@@ -1569,7 +1569,8 @@ WHERE ISNULL(P.PropertyDeleted, 0) = 0
 GO
 
 -- Deal by deal (dsTransactionsList.Crystal_DealByDeal): each deal with its property, status, figures, selected
--- quote, bid or offer, main contact and (with @WithCommissions, where the user may see them) its commission.
+-- quote, bid or offer, main contact, its salespeople's initials and (with @WithCommissions, where the user may see
+-- them) its commission.
 CREATE PROCEDURE usp_Crystal_DealByDeal_Teams
 	@ABookUCs varchar(1000) = '',
 	@MyTransactions bit = 0,
@@ -1611,9 +1612,30 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
 	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
 	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
+INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
+DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
+DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+		A.ABookFileAs
+	FROM tblDealRelatedSalespeople SP
+	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
+	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+	WHERE ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0
+	ORDER BY A.ABookFileAs
+OPEN sp
+FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+WHILE @@FETCH_STATUS = 0
+BEGIN
+	UPDATE #sp SET Initials = ISNULL(Initials + ', ', '') + @spinitials, Names = ISNULL(Names + ', ', '') + ISNULL(@spname, '')
+	WHERE DealUC = @spdeal
+	FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+END
+CLOSE sp
+DEALLOCATE sp
 SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
 	CAST(CASE WHEN ISNUMERIC(D.FileNumber) = 1 THEN CAST(D.FileNumber AS int) ELSE 0 END AS int) AS OnlyNumericFileNum,
-	D.DealType_FK, D.DealName, @WithCommissions AS WithCommissions, CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC, D.DealUC AS DealUC_FK,
+	D.DealType_FK, D.DealName, @WithCommissions AS WithCommissions, SI.Initials AS SalespersonsInitials, CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC,
+	D.DealUC AS DealUC_FK,
 	CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC, DB.DealBrokerageAskingPrice,
 	S.StatusCode, S.StatusUC, S.StatusOrder,
 	CAST((SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) AS datetime) AS StatusHistoryDateTimeEntered,
@@ -1633,6 +1655,7 @@ SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
 	CAST(CASE WHEN V.Visible = 1 THEN CM.CommissionBusinessAmount END AS money) AS BusinessAmount, P.PropertyFileAsName AS PropertyFileASName
 FROM #d X
 INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+LEFT JOIN #sp SI ON SI.DealUC = D.DealUC
 INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
 LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
 LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
@@ -1845,9 +1868,30 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
 	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
 	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
+INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
+DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
+DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+		A.ABookFileAs
+	FROM tblDealRelatedSalespeople SP
+	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
+	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+	WHERE ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0
+	ORDER BY A.ABookFileAs
+OPEN sp
+FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+WHILE @@FETCH_STATUS = 0
+BEGIN
+	UPDATE #sp SET Initials = ISNULL(Initials + ', ', '') + @spinitials, Names = ISNULL(Names + ', ', '') + ISNULL(@spname, '')
+	WHERE DealUC = @spdeal
+	FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+END
+CLOSE sp
+DEALLOCATE sp
 SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
 	CAST(CASE WHEN ISNUMERIC(D.FileNumber) = 1 THEN CAST(D.FileNumber AS int) ELSE 0 END AS int) AS OnlyNumericFileNum,
-	D.DealType_FK, D.Deleted, D.DealName, @WithCommissions AS WithCommissions, CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC,
+	D.DealType_FK, D.Deleted, D.DealName, @WithCommissions AS WithCommissions, SI.Initials AS SalespersonsInitials,
+	CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC,
 	D.DealUC AS DealUC_FK, CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC, DB.DealBrokerageAskingPrice,
 	S.StatusCode, S.StatusUC, S.StatusDescription, S.StatusOrder,
 	CAST((SELECT MAX(H.StatusHistoryDateTimeEntered) FROM tblStatusHistory H WHERE H.StatusHistoryDealUC_FK = D.DealUC) AS datetime) AS StatusHistoryDateTimeEntered,
@@ -1879,6 +1923,7 @@ SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber,
 		WHEN 'DealName' THEN D.DealName WHEN 'FileNumber' THEN D.FileNumber END AS varchar(255)) AS SortBy
 FROM #d X
 INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+LEFT JOIN #sp SI ON SI.DealUC = D.DealUC
 INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
 LEFT JOIN tblDealTypes DT ON DT.DealTypeUC = D.DealType_FK
 LEFT JOIN tblPropertyClassification PC ON PC.PropertyClassificationUC = P.PropertyClassificationUC_FK
@@ -2166,6 +2211,26 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 	@PropHouseTypes = @PropHouseTypes, @Banks = @Banks, @ExpectedClosingDateFrom = @ExpectedClosingDateFrom,
 	@ExpectedClosingDateTo = @ExpectedClosingDateTo, @ExpectedClosingDateSelected = @ExpectedClosingDateSelected,
 	@Cities = @Cities, @States = @States, @TeamString = @TeamString
+CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
+INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
+DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
+DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+		A.ABookFileAs
+	FROM tblDealRelatedSalespeople SP
+	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
+	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+	WHERE ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0
+	ORDER BY A.ABookFileAs
+OPEN sp
+FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+WHILE @@FETCH_STATUS = 0
+BEGIN
+	UPDATE #sp SET Initials = ISNULL(Initials + ', ', '') + @spinitials, Names = ISNULL(Names + ', ', '') + ISNULL(@spname, '')
+	WHERE DealUC = @spdeal
+	FETCH NEXT FROM sp INTO @spdeal, @spinitials, @spname
+END
+CLOSE sp
+DEALLOCATE sp
 SELECT D.DealUC, D.DealName, P.PropertyFileAsName AS PropertyFileASName,
 	CAST(LTRIM(ISNULL(P.PropertyStreetNumber, '') + ' ' + ISNULL(P.PropertyStreetName, '')) AS varchar(255)) AS PropertyAddress,
 	PF.PropertyFinancialsCapRate, P.PropertyNumberTotalUnits, P.PropertySqFeet, DB.DealBrokerageAskingPrice, S.StatusCode, S.StatusUC,
@@ -2174,12 +2239,12 @@ SELECT D.DealUC, D.DealName, P.PropertyFileAsName AS PropertyFileASName,
 	P.PropertyDescription,
 	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedContacts C INNER JOIN tblAddressBook A ON A.ABookUniqueCode = C.DealRelatedContactsABookUC_FK
 		WHERE C.DealRelatedContactsDealUC_FK = D.DealUC AND C.DealRelatedContactsIsMain = 1) AS varchar(255)) AS MainContact,
-	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedSalespeople SP INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
-		WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0) AS varchar(255)) AS Salespersons,
+	SI.Names AS Salespersons,
 	CI.CompanyInitials, CI.CompanyName, PC.PropertyClassificationType, CAST(ISNULL(D.DealTeam, 0) AS bit) AS DealTeam, DV.DivisionType,
 	CAST(ISNULL(@Divisions, 0) AS bit) AS Divisions
 FROM #d X
 INNER JOIN tblDeal D ON D.DealUC = X.DealUC
+LEFT JOIN #sp SI ON SI.DealUC = D.DealUC
 INNER JOIN tblProperty P ON P.PropertyUC = D.PropertyUC_FK
 INNER JOIN tblDealBrokerage DB ON DB.DealBrokerageDealUC_FK = D.DealUC AND D.DealType_FK = 2
 LEFT JOIN tblStatus S ON S.StatusUC = DB.DealBrokerageStatusUC_FK
@@ -2639,13 +2704,39 @@ ORDER BY R.RentRollUnitNumber
 GO
 
 -- The transaction snapshot of one deal (renamed Crystal_TransactionData by its caller; dsTransactions): the deal, its
--- brokerage, financing or leasing row with the selected bid, quote or offer, its property and contacts.
+-- brokerage, financing or leasing row with the selected bid, quote or offer, its property, contacts and salespeople.
 -- @userIDs and @UserIsSalesperson are taken and do not filter.
 CREATE PROCEDURE usp_Crystal_TransactionData
 	@dealID int,
 	@userIDs char(4) = NULL,
 	@UserIsSalesperson bit = 0
 AS
+SET NOCOUNT ON
+DECLARE @names varchar(2000), @others varchar(2000), @name varchar(255)
+DECLARE sp CURSOR FOR SELECT A.ABookFileAs FROM tblDealRelatedSalespeople SP
+	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
+	WHERE SP.DealRelatedSalespeopleDealUC_FK = @dealID AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0 ORDER BY A.ABookFileAs
+OPEN sp
+FETCH NEXT FROM sp INTO @name
+WHILE @@FETCH_STATUS = 0
+BEGIN
+	SET @names = ISNULL(@names + ', ', '') + ISNULL(@name, '')
+	FETCH NEXT FROM sp INTO @name
+END
+CLOSE sp
+DEALLOCATE sp
+DECLARE rc CURSOR FOR SELECT A.ABookFileAs FROM tblDealRelatedContacts C
+	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = C.DealRelatedContactsABookUC_FK
+	WHERE C.DealRelatedContactsDealUC_FK = @dealID AND ISNULL(C.DealRelatedContactsIsMain, 0) = 0 ORDER BY A.ABookFileAs
+OPEN rc
+FETCH NEXT FROM rc INTO @name
+WHILE @@FETCH_STATUS = 0
+BEGIN
+	SET @others = ISNULL(@others + ', ', '') + ISNULL(@name, '')
+	FETCH NEXT FROM rc INTO @name
+END
+CLOSE rc
+DEALLOCATE rc
 SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber, D.DealType_FK, D.Deleted, D.DealName, D.IsPrivate,
 	CAST(D.DealType_FK AS varchar(10)) AS DealTypeUC, D.DealUC AS DealUC_FK,
 	CAST(COALESCE(DF.DealFinancingUC, DB.DealBrokerageUC, DL.DealLeasingUC) AS int) AS SpecificDealUC,
@@ -2680,8 +2771,7 @@ SELECT D.DealUC, D.PropertyUC_FK, D.FileNumber, D.DealType_FK, D.Deleted, D.Deal
 	PF.PropertyFinancialsROI_PurchasePrice, PF.PropertyFinancialsROI_ClosingCostDollars AS PropertyFinancialsROI_closingCostDollars,
 	PF.PropertyFinancialsROI_LoanAmount, PF.PropertyFinancialsROI_NOI, PF.PropertyFinancialsROI_MonthlyPI, B.BoroughDescription,
 	P.PropertyCounty, QS.StatusDescription AS quoteStatus, BS.StatusDescription AS bidStatus, MCA.ABookFileAs AS MainContact,
-	CAST((SELECT TOP 1 A.ABookFileAs FROM tblDealRelatedSalespeople SP INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
-		WHERE SP.DealRelatedSalespeopleDealUC_FK = D.DealUC AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0) AS varchar(255)) AS Salespersons,
+	@others AS OtherContacts, @names AS Salespersons,
 	MC.DealRelatedContactsDescription AS MainContactDescription, S.StatusOrder,
 	CAST(BK.PhoneBusiness1 AS varchar(50)) AS BankerPhone, Q.DealFinancingQuoteBankerName AS BankerName, Q.DealFinancingQuoteBankName AS BankName,
 	BB.DealBrokerageBidBidder AS Bidder, BB.DealBrokerageBidBroker AS Broker, LO.DealLeasingOfferOnBehalfOf AS Tenant
