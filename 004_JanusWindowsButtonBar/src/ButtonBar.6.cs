@@ -27,21 +27,21 @@ namespace Janus.Windows.ButtonBar
 				item.Group.Visible == false) return;
 			
 			// Sizes must be current before the item rectangles are compared below.
-			if (!isGraphicsValid) {
+			if (!controlAreaPainted) {
 				Graphics gg = CreateGraphics();
 				ButtonBarFormatStyle f = groupsBackgroundFormatStyle;
-				this.OnInvalidateSize(gg, f);
+				this.d(gg, f);
 				gg.Dispose();
 			}
 			
-			// Update forces any pending paint to run now. If clWnd is still null after that,
+			// Update forces any pending paint to run now. If firstVisibleItem is still null after that,
 			// nothing is scrolled.
-			if (clWnd == null) {
+			if (firstVisibleItem == null) {
 				base.Update();
-				if (clWnd == null) return;
+				if (firstVisibleItem == null) return;
 			}
 
-			// Selecting the group clears clWnd (see SelectedGroup). Update repaints synchronously
+			// Selecting the group clears firstVisibleItem (see SelectedGroup). Update repaints synchronously
 			// so the new group's layout exists before scrolling.
 			if (activeGroup != item.Group) {
 				this.SelectedGroup = item.Group;
@@ -50,10 +50,10 @@ namespace Janus.Windows.ButtonBar
 			
 			// Item rectangles of the newly selected group must be measured before the scroll loops
 			// read them.
-			if (!isItemsAreaValid) {
+			if (!groupsBackgroundPainted) {
 				Graphics gg = CreateGraphics();
 				ButtonBarFormatStyle f = groupsBackgroundFormatStyle;
-				this.OnInvalidateLayoutSize(gg, activeGroup, f);
+				this.ArrangeGroup(gg, activeGroup, f);
 				gg.Dispose();
 			}
 			
@@ -117,17 +117,17 @@ namespace Janus.Windows.ButtonBar
 
 					// Deselect current item of the previous group.
 					this.SelectedItem = null;
-					// clWnd is cleared on every group change. EnsureVisible relies on this and
+					// firstVisibleItem is cleared on every group change. EnsureVisible relies on this and
 					// calls Update after switching groups so it is rebuilt before scrolling.
-					clWnd = null;
+					firstVisibleItem = null;
 					// GroupSelected fires after activeGroup, its flag and the cleared item are in
 					// place, but before visibility handling and the refresh.
 					this.OnGroupSelected(e);
 					
-					// A group that is hidden can still become selected. SetGroupVisibility is then
+					// A group that is hidden can still become selected. a(group, false) is then
 					// applied to it.
 					if (activeGroup != null && !activeGroup.Visible)
-						this.SetGroupVisibility(activeGroup, false);
+						this.a(activeGroup, false);
 					
 					this.a(true);
 				}
@@ -223,7 +223,7 @@ namespace Janus.Windows.ButtonBar
 			// The draw mode follows whichever image GetBackImage picked.
 			if (activeGroup != null && SelectedGroup.BackgroundImage != null)
 				return activeGroup.BackGroundImageDrawMode;
-			return backImageDrawMode;
+			return imageDrawMode;
 		}
 		
 		internal bool IsThemed(ThemedArea area)
@@ -563,7 +563,7 @@ namespace Janus.Windows.ButtonBar
 		internal Brush GetBrush(ButtonBarArea area, object obj)
 		{
 			if (area == ButtonBarArea.ButtonBar) {
-				ButtonBarFormatStyle fmtLayoutStyleA = new ButtonBarFormatStyle(DefaultColor);
+				ButtonBarFormatStyle fmtLayoutStyleA = CreateDefaultFormatStyle();
 				return fmtLayoutStyleA.GetBackBrush(clientArea);
 			}
 
@@ -670,7 +670,7 @@ namespace Janus.Windows.ButtonBar
 					g.Clip = rgn;
 					// With the group work area shown, the painted rectangle is stretched to the
 					// far edge of workArea along the bar's direction.
-					if (showGroupworkArea) {
+					if (activeGroupIsLast) {
 						Rectangle rect = clientArea;
 						if (orientation == ButtonBarOrientation.Horizontal) {
 							rect.Width = workArea.Right - clientArea.Left;
@@ -692,9 +692,9 @@ namespace Janus.Windows.ButtonBar
 				} else {
 					ButtonBarFormatStyle fmtStyleItem = fmtLayoutMainItems.Merge(itm.FormatStyle);
 					if (grp.View == ButtonBarView.SmallIcons) {
-						DrawLargeIconDetails(g, itm, itm.Boundaries, fmtStyleItem, false);
+						DrawItem(g, itm, itm.Boundaries, fmtStyleItem, false);
 					} else {
-						DrawSmallIconDetails(g, itm, fmtStyleItem, false);
+						DrawItem(g, itm, itm.Boundaries, fmtStyleItem, false);
 					}
 
 					fmtStyleItem.DisposeResources();
@@ -863,7 +863,7 @@ namespace Janus.Windows.ButtonBar
 
 				if (IsThemed(ThemedArea.Groups) == false) {
 					imageIndex = b(group);
-					JNSN.DrawImage(g, group.Icon, groupImg, imageIndex, enabledGrps,
+					JNSN.DrawImage(g, group.Icon, groupImg, imageIndex, this.smallImageList,
 						bEnabled, rcText, fmtStyleHeader.BackColor);
 				}
 			}
@@ -886,7 +886,7 @@ namespace Janus.Windows.ButtonBar
 					alignStringFormat.FormatFlags = StringFormatFlags.DirectionVertical;
 					rotation = 0;
 					if (IsThemed(ThemedArea.Groups) == false) {
-						this.DrawGroupText(g, group, brRTmp, alignStringFormat, actualFmtStyle);
+						this.a(g, group, brRTmp, alignStringFormat, actualFmtStyle);
 						return;
 					}
 				}

@@ -184,7 +184,7 @@ namespace Janus.Windows.ButtonBar
             else
             {
                 gradientBrush.Draw(graphics, rectItem, drawHot, drawSelected1,
-                    imageEnabled, this.startGradient);
+                    imageEnabled, this.blendColor);
             }
 
             // A selected item's image moves 1px down and right for a pressed look. The text moves
@@ -205,11 +205,11 @@ namespace Janus.Windows.ButtonBar
                 imageRect.Offset(1, 1);
                 JNSN.a(graphics, item.Icon, image, imageRect);
             }
-            else if (showSmallImages)
+            else if (this.largeImageList != null)
             {
                 int imageIndex = this.b(item);
                 JNSN.DrawImage(graphics, item.Icon, image, imageIndex,
-                    largeButtons, imageEnabled, imageRect,
+                    this.largeImageList, imageEnabled, imageRect,
                     style.BackColor);
             }
             else
@@ -249,7 +249,7 @@ namespace Janus.Windows.ButtonBar
                     if (itemAppearance == ItemAppearance.Flat ||
                         visualStyle == Janus.Windows.ButtonBar.VisualStyle.Office2003)
                         drawIcon = true;
-                    this.DrawDisabledText(graphics, style.BackColor, item.Text, f,
+                    this.DrawString(graphics, style.BackColor, item.Text, f,
                         TxtFormat, txtRect, drawIcon, style.ForeColorAlphaMode);
 
                 }

@@ -40,6 +40,18 @@ namespace Janus.Windows.ButtonBar.Internal
 		}
 
 		/// <summary>
+		/// The group appearance and the border style come with each drawing call; nothing this
+		/// painter keeps depends on them.
+		/// </summary>
+		internal void UpdateTheme(GroupAppearance appearance)
+		{
+		}
+
+		internal void UpdateTheme(BorderStyle borderStyle)
+		{
+		}
+
+		/// <summary>
 		/// A group header: its style's background (white when paintWhite, a lighter face when
 		/// pressed) and the edges borders names, raised or sunken after the appearance.
 		/// </summary>
