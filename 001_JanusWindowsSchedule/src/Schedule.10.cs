@@ -253,7 +253,7 @@ namespace Janus.Windows.Schedule
 
                 ResolveResolution();
 				
-                this.RaiseRefreshEvent(EventArgs.Empty);
+                this.OnAppointmentsRefreshed(EventArgs.Empty);
 				
 				this.appointmentsLayoutDirty = true;
                 this.filterApplied = true;

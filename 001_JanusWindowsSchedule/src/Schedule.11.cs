@@ -1265,7 +1265,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (app.Selected)
 				{
-					this.DeselectAppointment(app);
+					this.UnselectAppointment(app);
 				}
 
 				if (evArgs.DeleteTheSeries == true)
@@ -1342,7 +1342,7 @@ namespace Janus.Windows.Schedule
             
 			if (updateLayout)
 			{
-				this.UpdateAppointmentLayout(sender);
+				this.RefreshOccurrenceLayout(sender);
 			}
             // QueryAppointment is raised on every refresh, even without a layout update.
             this.OnQueryAppointment(EventArgs.Empty);
@@ -1434,7 +1434,7 @@ namespace Janus.Windows.Schedule
 					}
 					break;
 				case EditType.Change :
-					this.PositionIndependentAppointment(app);
+					this.RefreshOccurrenceLayout(app);
 					break;
 				case EditType.Remove :
 					// While a recurring deletion is pending and its exception has not been created
@@ -1447,7 +1447,7 @@ namespace Janus.Windows.Schedule
 
 					if (app.Selected)
 					{
-						this.DeselectAppointment(app);
+						this.UnselectAppointment(app);
 					}
 					if (app.RecurrencePattern != null && this.recurrenceAppointments.Contains(app) )
 					{
@@ -1462,7 +1462,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (this.RecurrentToBeDeleted == app)
 						{
-							this.DeselectRecurrent(app);
+							this.UnselectAppointment(app);
 						}
 						// The index is saved and restored around InternalRemove, so the removed
 						// appointment keeps its former Index.

@@ -372,7 +372,7 @@ namespace Janus.Windows.Schedule
 				yv = null;
 			}
 			if (headerControl != null && !headerControl.IsDisposed)
-				HelperControl(headerControl, true);
+				AddMouseClickeventHandler(headerControl, true);
 			if (xw != null)
 			{
 				try
@@ -721,7 +721,7 @@ namespace Janus.Windows.Schedule
 						#region -> Helper
 						if (headerControl != null)
 						{
-							HelperControl(headerControl, true);
+							AddMouseClickeventHandler(headerControl, true);
 							headerControl.Dispose();
 							headerControl = null;
 

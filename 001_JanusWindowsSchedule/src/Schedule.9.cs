@@ -178,10 +178,10 @@ namespace Janus.Windows.Schedule
 				// only if IsBound gives the same answer at detach time as it did here.
 				if (this.IsBound)
 				{
-                    ((IBindingList)ListManager.List).ListChanged += new ListChangedEventHandler(this.CurrencyManager_ListChanged);
+                    ((IBindingList)ListManager.List).ListChanged += new ListChangedEventHandler(this._ListChanged);
 				}
 
-                ListManager.ItemChanged += new ItemChangedEventHandler(this.CurrencyManager_ItemChanged);
+                ListManager.ItemChanged += new ItemChangedEventHandler(this._ItemChanged);
 			}
 		}
 
@@ -192,10 +192,10 @@ namespace Janus.Windows.Schedule
 			{
 				if (IsBound)
 				{
-                    ((IBindingList)ListManager.List).ListChanged -= new ListChangedEventHandler(this.CurrencyManager_ListChanged);
+                    ((IBindingList)ListManager.List).ListChanged -= new ListChangedEventHandler(this._ListChanged);
 				}
 
-                ListManager.ItemChanged -= new ItemChangedEventHandler(this.CurrencyManager_ItemChanged);
+                ListManager.ItemChanged -= new ItemChangedEventHandler(this._ItemChanged);
 			}
 		}
 

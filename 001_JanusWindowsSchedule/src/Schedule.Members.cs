@@ -626,6 +626,85 @@ namespace Janus.Windows.Schedule
 			return this.verticalScroll.Visible && this.verticalScroll.Enabled;
 		}
 
+		/// <summary>The current time line moves: the view is painted again.</summary>
+		private void OnCurrentTimeTimerTick(object sender, EventArgs e)
+		{
+			this.Invalidate();
+		}
+
+		/// <summary>A field was added, removed or changed: the fields are bound again and the view laid out.</summary>
+		internal void OnCollectionChanged(ScheduleField field, FieldEditType editType)
+		{
+			if (this.listManager != null && !this.IsLoading)
+				this.RebindFields();
+			this.SetLayoutChanged();
+		}
+
+		/// <summary>The view may change unless an appointment's text is being edited.</summary>
+		internal bool CanChangeView()
+		{
+			return !this.editing;
+		}
+
+		internal bool HasEditingAppointment()
+		{
+			return this.editing && this.appointmentEditor != null;
+		}
+
+		internal int GetViewRight()
+		{
+			return this.GetClientRight();
+		}
+
+		/// <summary>Keeps a time of day inside the hours the day view shows.</summary>
+		internal TimeSpan AdjustVisibleTime(TimeSpan time)
+		{
+			TimeSpan start = TimeSpan.FromHours(this.dayStartHour);
+			TimeSpan end = TimeSpan.FromHours(this.dayEndHour);
+			if (time < start)
+				return start;
+			if (time > end)
+				return end;
+			return time;
+		}
+
+		internal AppointmentRenderer GetActiveBar()
+		{
+			return this.pressedBar;
+		}
+
+		/// <summary>Moves the selected appointments by a time span, to an owner when one is given.</summary>
+		internal void MoveSelected(TimeSpan offset, ScheduleAppointmentOwner owner)
+		{
+			foreach (ScheduleAppointment appointment in new ArrayList(this.selectedAppointments))
+			{
+				appointment.Move(appointment.StartTime.Add(offset), appointment.EndTime.Add(offset));
+				if (owner != null && this.GroupsByOwner())
+					appointment.Owner = owner.Value;
+			}
+			this.NotifyAppointmentsChanged();
+		}
+
+		/// <summary>True while the Schedule itself writes to the bound list.</summary>
+		internal bool IsUpdating()
+		{
+			return this.dataBinding;
+		}
+
+		/// <summary>The appointment events are raised again after a load.</summary>
+		internal void RestoreBehavior(bool raiseEvents)
+		{
+			this.suspendAppointmentEvents = false;
+			this.raiseAppointmentEvents = raiseEvents;
+		}
+
+		internal string GetRecurrenceInfoMember() { return this.RecurrenceInfoMember; }
+
+		internal void DeselectAll()
+		{
+			this.selectedAppointments.Clear();
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{

@@ -792,7 +792,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.Schedule != null && this.schedule.ActiveEditor != null && this.Schedule.ActiveEditor.EditingAppointment == this)
+				if (this.Schedule != null && this.schedule.y() != null && this.Schedule.y().solteza_Appointment == this)
 					return true;
 				else
 					return false;
