@@ -570,7 +570,7 @@ AS
 SET NOCOUNT ON
 DECLARE @uc int, @n int
 SET @n = 0
-DECLARE c CURSOR FOR SELECT PriorityUC FROM tblPriorities ORDER BY CAST(PriorityOrder AS int), PriorityUC
+DECLARE c CURSOR LOCAL FOR SELECT PriorityUC FROM tblPriorities ORDER BY CAST(PriorityOrder AS int), PriorityUC
 OPEN c
 FETCH NEXT FROM c INTO @uc
 WHILE @@FETCH_STATUS = 0
@@ -702,9 +702,10 @@ CREATE PROCEDURE usp_NextUniqueCode_ReserveFromTable
 	@DoNotReserve bit = 0
 AS
 SET NOCOUNT ON
-DECLARE @next int, @kept int
+DECLARE @next int, @kept int, @sql nvarchar(4000)
+SET @sql = N'SELECT MAX(' + QUOTENAME(@ColumnName) + N') FROM ' + QUOTENAME(@TableName)
 CREATE TABLE #m (m int)
-INSERT INTO #m EXEC ('SELECT MAX(' + QUOTENAME(@ColumnName) + ') FROM ' + QUOTENAME(@TableName))
+INSERT INTO #m EXEC (@sql)
 SET @next = ISNULL((SELECT MAX(m) FROM #m), 0) + 1
 SET @kept = (SELECT NextUC FROM tblNextUniqueCodes WHERE TableName = @TableName AND ColumnName = @ColumnName)
 IF ISNULL(@kept, 0) > @next SET @next = @kept
@@ -733,9 +734,11 @@ CREATE PROCEDURE usp_NextUniqueCode_PreviewReg
 	@Criteria varchar(4000) = ''
 AS
 SET NOCOUNT ON
+DECLARE @sql nvarchar(4000)
+SET @sql = N'SELECT MAX(' + QUOTENAME(@ColumnName) + N') FROM ' + QUOTENAME(@TableName)
+	+ CASE WHEN ISNULL(@Criteria, '') = '' THEN N'' ELSE N' WHERE ' + @Criteria END
 CREATE TABLE #m (m int)
-INSERT INTO #m EXEC ('SELECT MAX(' + QUOTENAME(@ColumnName) + ') FROM ' + QUOTENAME(@TableName)
-	+ CASE WHEN ISNULL(@Criteria, '') = '' THEN '' ELSE ' WHERE ' + @Criteria END)
+INSERT INTO #m EXEC (@sql)
 SELECT ISNULL((SELECT MAX(m) FROM #m), 0) + 1 AS NextUC
 GO
 
@@ -1333,7 +1336,9 @@ CREATE PROCEDURE usp_DatabaseBackup
 	@Password varchar(50) = NULL
 AS
 SET NOCOUNT ON
-EXEC ('BACKUP DATABASE ' + QUOTENAME(@DBName) + ' TO DISK = ''' + REPLACE(@DBPath, '''', '''''') + '''')
+DECLARE @sql nvarchar(1000)
+SET @sql = N'BACKUP DATABASE ' + QUOTENAME(@DBName) + N' TO DISK = ''' + REPLACE(@DBPath, '''', '''''') + N''''
+EXEC (@sql)
 GO
 
 -- "Delete all your data": contacts, properties, deals and what hangs on them, calendar, to-dos, documents, leads,
@@ -1615,7 +1620,7 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
 INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
 DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
-DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+DECLARE sp CURSOR LOCAL FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
 		A.ABookFileAs
 	FROM tblDealRelatedSalespeople SP
 	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
@@ -1871,7 +1876,7 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
 INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
 DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
-DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+DECLARE sp CURSOR LOCAL FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
 		A.ABookFileAs
 	FROM tblDealRelatedSalespeople SP
 	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
@@ -2214,7 +2219,7 @@ INSERT INTO #d EXEC usp_Crystal_ReportDeals @ABookUCs = @ABookUCs, @MyTransactio
 CREATE TABLE #sp (DealUC int, Initials varchar(500), Names varchar(2000))
 INSERT INTO #sp (DealUC) SELECT DealUC FROM #d
 DECLARE @spdeal int, @spinitials varchar(10), @spname varchar(255)
-DECLARE sp CURSOR FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
+DECLARE sp CURSOR LOCAL FOR SELECT SP.DealRelatedSalespeopleDealUC_FK, UPPER(LEFT(ISNULL(A.ABookFirstName, ''), 1) + LEFT(ISNULL(A.ABookLastName, ''), 1)),
 		A.ABookFileAs
 	FROM tblDealRelatedSalespeople SP
 	INNER JOIN #d X ON X.DealUC = SP.DealRelatedSalespeopleDealUC_FK
@@ -2713,7 +2718,7 @@ CREATE PROCEDURE usp_Crystal_TransactionData
 AS
 SET NOCOUNT ON
 DECLARE @names varchar(2000), @others varchar(2000), @name varchar(255)
-DECLARE sp CURSOR FOR SELECT A.ABookFileAs FROM tblDealRelatedSalespeople SP
+DECLARE sp CURSOR LOCAL FOR SELECT A.ABookFileAs FROM tblDealRelatedSalespeople SP
 	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = SP.DealRelatedSalespeopleABookUniqueCode_FK
 	WHERE SP.DealRelatedSalespeopleDealUC_FK = @dealID AND ISNULL(SP.DealRelatedSalespeopleUserIsOnlyWatcher, 0) = 0 ORDER BY A.ABookFileAs
 OPEN sp
@@ -2725,7 +2730,7 @@ BEGIN
 END
 CLOSE sp
 DEALLOCATE sp
-DECLARE rc CURSOR FOR SELECT A.ABookFileAs FROM tblDealRelatedContacts C
+DECLARE rc CURSOR LOCAL FOR SELECT A.ABookFileAs FROM tblDealRelatedContacts C
 	INNER JOIN tblAddressBook A ON A.ABookUniqueCode = C.DealRelatedContactsABookUC_FK
 	WHERE C.DealRelatedContactsDealUC_FK = @dealID AND ISNULL(C.DealRelatedContactsIsMain, 0) = 0 ORDER BY A.ABookFileAs
 OPEN rc
