@@ -91,6 +91,7 @@ Public Class CalendarProceduresTests
         Dim todo As New clsToDos
         todo.ToDoItemUC = NextCode("tblToDoItems", "ToDoItemUC")
         todo.Subject = "Call the lender"
+        todo.PriorityUC = CInt(ContactProceduresTests.RunSql("INSERT INTO tblPriorities (Priority, PriorityOrder) VALUES ('High', '1'); SELECT SCOPE_IDENTITY()"))
         todo.DueDateTime = Today.AddDays(-3).ToString("yyyy-MM-dd")
         todo.CompletedDate = ""
         todo.ReminderDateTime = ""
@@ -105,7 +106,7 @@ Public Class CalendarProceduresTests
         Assert.Equal("7", back.RelatedProperties)
         Assert.Equal(user, back.RelatedUsers)
         Assert.True(da.IsToDoReminderEnabled(todo.ToDoItemUC, user))
-        Assert.True(Listed(da.GetToDoList(user, False, False, True, False), todo.ToDoItemUC))
+        Assert.Equal("High", da.GetToDoList(user, False, False, True, False).Tables(0).Select("ToDoItemUC = " & todo.ToDoItemUC)(0)("Priority"))
         Assert.False(Listed(da.GetToDoList(user, False, True, False, False), todo.ToDoItemUC))
         Assert.False(Listed(da.GetToDoList(NewUser(), False, False, False, False), todo.ToDoItemUC))
 

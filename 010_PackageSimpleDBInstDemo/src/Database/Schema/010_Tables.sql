@@ -1519,7 +1519,7 @@ GO
 
 CREATE TABLE [dbo].[tblPriorities] (
 	[PriorityUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-	[Priority] int NULL,
+	[Priority] varchar(50) NULL,
 	[PriorityOrder] varchar(255) NULL
 )
 GO
