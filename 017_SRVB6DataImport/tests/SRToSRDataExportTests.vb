@@ -53,9 +53,9 @@ Public Class SRToSRDataExportTests
 
     ' Two contacts and two properties of the local database are copied into the network database
     ' for the network user; the map of old to new keys is kept for undo, and the workstation is
-    ' pointed at the network's config folder.
+    ' pointed at the network's config folder; the rollback of that import deletes them again.
     <Fact>
-    Public Sub ExportCopiesContactsAndPropertiesIntoTheNetworkDatabase()
+    Public Sub ExportCopiesContactsAndPropertiesIntoTheNetworkDatabaseAndTheRollbackDeletesThem()
         Dim suffix As String = CStr(Process.GetCurrentProcess().Id)
         Dim oldinfo As Config.clsConfigInfo = Config.GetConfigInfo(Install("SRLocal" & suffix))
         Dim newinfo As Config.clsConfigInfo = Config.GetConfigInfo(Install("SRNetwork" & suffix))
@@ -112,5 +112,12 @@ Public Class SRToSRDataExportTests
             Assert.Equal("agent", Scalar(newinfo.DBDatabase, "SELECT PropertyWhoEnteredUserLogin_FK FROM tblProperty WHERE PropertyFileAsName=@p0", name))
         Next
         Assert.Equal(4, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblSRImportUCMaps WHERE TableUC_FK IN (1, 2)")))
+
+        ' SRImportRollbackForm, on the network database, undoes that import by its number.
+        Use(newinfo)
+        Call (New Global.SRVB6DataImport.SRToSRDataExport).UndoImportFromRealEstate2002(CLng(Scalar(newinfo.DBDatabase, "SELECT SRImportUC FROM tblSRImports")))
+        Assert.Equal(2, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblAddressBook WHERE ABookDeleted=1")))
+        Assert.Equal(2, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblProperty WHERE PropertyDeleted=1")))
+        Assert.Equal(0, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblSRImports")))
     End Sub
 End Class
