@@ -210,12 +210,12 @@ namespace Janus.Windows.Schedule
 						{
 							if (this.hideSelection == HideSelection.HighlightInactive)
 							{
-								style = style.CreateNewStyle(this.selectedInactiveFormatStyle);
+								style = style.Intersect(this.selectedInactiveFormatStyle);
 							}
 						}
 						else
 						{
-							style = style.CreateNewStyle(this.selectedFormatStyle);
+							style = style.Intersect(this.selectedFormatStyle);
 						}
 					}
 				}
@@ -351,9 +351,9 @@ namespace Janus.Windows.Schedule
 			// from the yellow one. They are passed as main, alternate, work and alternate-work
 			// styles, and all are ended after the loop.
 			ScheduleFormatStyle mainItems = new ScheduleFormatStyle(this.appointmentsFormatStyle);
-			ScheduleFormatStyle alternateGray = mainItems.CreateNewStyle(this.alternateBackColorGray );
-			ScheduleFormatStyle alternateYellow = mainItems.CreateNewStyle(this.alternateBackColorYellow);
-			ScheduleFormatStyle printColors = alternateYellow.CreateNewStyle(this.printColors);
+			ScheduleFormatStyle alternateGray = mainItems.Intersect(this.alternateBackColorGray );
+			ScheduleFormatStyle alternateYellow = mainItems.Intersect(this.alternateBackColorYellow);
+			ScheduleFormatStyle printColors = alternateYellow.Intersect(this.printColors);
 			
 			int rowTop;
 			int i;
@@ -468,11 +468,11 @@ namespace Janus.Windows.Schedule
 						// so February cells differ from March cells.
 						if (monthArea.Date.Month %2 == 0)
 						{
-							newStyle = newStyle.CreateNewStyle(this.alternatingMonthDaysFormatStyle );
+							newStyle = newStyle.Intersect(this.alternatingMonthDaysFormatStyle );
 						}
 						if (monthArea.Date != null)
 						{
-							newStyle = newStyle.CreateNewStyle(monthArea.Date);
+							newStyle = newStyle.Intersect(monthArea.GetFormatStyle());
 						}
                         
 						brush = newStyle.GetBackgroundBrush(monthBounds);
@@ -1136,7 +1136,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (monthArea.Date != null)
 			{
-				newStyle = newStyle.CreateNewStyle(monthArea.Date);
+				newStyle = newStyle.Intersect(monthArea.GetFormatStyle());
 			}
 			return newStyle;
 		}
@@ -1146,7 +1146,7 @@ namespace Janus.Windows.Schedule
 			ScheduleFormatStyle newStyle = new ScheduleFormatStyle(this.headersFormatStyle);
 			if (monthArea.Date != null)
 			{
-				newStyle = newStyle.CreateNewStyle(monthArea.Date);
+				newStyle = newStyle.Intersect(monthArea.GetFormatStyle());
 			}
 			return newStyle;
 		}
@@ -1199,7 +1199,7 @@ namespace Janus.Windows.Schedule
 
 					if (intervalRow.Date != null)
 					{
-						command = command.CreateNewStyle(intervalRow.Date);
+						command = command.Intersect(intervalRow.GetFormatStyle());
 					}
 
 					brushItems = command.GetBackgroundBrush(bounds);

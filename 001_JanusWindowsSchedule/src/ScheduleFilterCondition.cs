@@ -387,6 +387,13 @@ namespace Janus.Windows.Schedule
 
         #region Methods
 
+        /// <summary>An edited condition takes effect: the Schedule filters its appointments again.</summary>
+        internal void ApplyChanges()
+        {
+            if (this.Schedule != null)
+                this.Schedule.ResolveResolution();
+        }
+
         internal bool Execute(ScheduleAppointment appointment)
         {
             return ExecuteCondition(appointment);

@@ -33,8 +33,8 @@ namespace Janus.Windows.Schedule.Design
 
         [Browsable(false)]
         public ScheduleFilterCondition FilterCondition {
-            get { return conditionEditor.JNSO_000; }
-            set { conditionEditor.JNSO_000 = value; }
+            get { return conditionEditor.FilterCondition; }
+            set { conditionEditor.FilterCondition = value; }
         }
         /// <summary>
         /// Setting the context also gives the condition editor the schedule it belongs to, or
@@ -45,9 +45,9 @@ namespace Janus.Windows.Schedule.Design
             set {
                 context = value;
                 if (context != null)
-                    conditionEditor.JNSO_003 = context.Schedule;
+                    conditionEditor.Schedule = context.Schedule;
                 else
-                    conditionEditor.JNSO_003 = null;
+                    conditionEditor.Schedule = null;
             }
         }
         private void InitializeComponent() {
@@ -58,13 +58,13 @@ namespace Janus.Windows.Schedule.Design
             conditionEditor.Anchor = ((System.Windows.Forms.AnchorStyles) (((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom)
                         | System.Windows.Forms.AnchorStyles.Left | System.Windows.Forms.AnchorStyles.Right)));
             conditionEditor.DockPadding.All = 1;
-            conditionEditor.JNSO_000 = null;
+            conditionEditor.FilterCondition = null;
             conditionEditor.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((System.Byte) (0)));
             conditionEditor.Location = new System.Drawing.Point(0, 2);
             conditionEditor.Name = "ConditionEditorControl";
             conditionEditor.Size = new System.Drawing.Size(559, 293);
             conditionEditor.TabIndex = 0;
-            conditionEditor.JNSO_003 = null;
+            conditionEditor.Schedule = null;
             okButton.Anchor = ((System.Windows.Forms.AnchorStyles) ((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
             okButton.DialogResult = System.Windows.Forms.DialogResult.OK;
             okButton.Location = new System.Drawing.Point(388, 297);

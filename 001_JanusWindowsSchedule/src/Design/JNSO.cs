@@ -1,0 +1,35 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using Janus.Windows.Schedule.EditControls;
+
+namespace Janus.Windows.Schedule.Design
+{
+	/// <summary>
+	/// The condition editor of the filter-condition dialog (JNSD): the condition being edited and
+	/// the Schedule whose fields it refers to, shown in the filter editor JNSP.
+	/// </summary>
+	internal class JNSO : UserControl
+	{
+		private JNSP editor;
+
+		internal JNSO()
+		{
+			this.editor = new JNSP();
+			this.editor.Dock = DockStyle.Fill;
+			this.Controls.Add(this.editor);
+		}
+
+		internal ScheduleFilterCondition FilterCondition
+		{
+			get { return this.editor.SelectedCondition; }
+			set { this.editor.SelectedCondition = value; }
+		}
+
+		internal Schedule Schedule
+		{
+			get { return this.editor.SelectedSchedule; }
+			set { this.editor.SelectedSchedule = value; }
+		}
+	}
+}
