@@ -28,6 +28,17 @@ Public Class AdminProceduresTests
         Assert.Equal("mail", user.EmailPassword)
         Assert.True(sec.checkDBForPassword(crypto.Encrypt("first")).Tables("usp_CheckPassword").Rows.Count > 0)
 
+        ' Rights: the group's, less those the user's own row denies, and the user's own.
+        sec.AddGroupSecurityRight("Sales", 901, False)
+        sec.AddGroupSecurityRight("Sales", 902, False)
+        sec.AddUserSecurityRight("tessa", 902, True)
+        sec.AddUserSecurityRight("tessa", 903, False)
+        Dim rights As New List(Of Integer)
+        For Each row As DataRow In sec.GetSecurityRights("tessa", "").Tables("SecurityRights").Rows
+            rights.Add(CInt(row(0)))
+        Next
+        Assert.Equal(New Integer() {901, 903}, rights.FindAll(Function(r) r > 900).ToArray())
+
         ' Log on: login state and a session for this computer, found by user and by session.
         Dim session As String = "2026-12-14 09:30:00"
         sec.UpdateLoginInfo("tessa", True, session)

@@ -152,14 +152,22 @@ GO
 
 -- Security groups and rights ------------------------------------------------------------------------------------
 
+-- The rights the user holds (HasSecurityRight looks for the right's code in the first column): the user's own
+-- rights that grant, and the rights of the group (@GroupID, else the user's group) that grant where the user has
+-- no row of their own for that right (a user row that denies wins over the group).
 CREATE PROCEDURE usp_GetUserSecurityRights
 	@UserID varchar(100),
-	@GroupID varchar(100)
+	@GroupID varchar(100) = ''
 AS
-SELECT R.*, S.SecurityRightsDescription
+SET NOCOUNT ON
+IF ISNULL(@GroupID, '') = '' SET @GroupID = (SELECT UserSecurityGroupID FROM tblUserSecurity WHERE UserID = @UserID)
+SELECT DISTINCT R.SecurityRightsUniqueCode, S.SecurityRightsDescription
 FROM tblUserSecurityRights R
 LEFT JOIN tblSecurityRights S ON S.SecurityRightsUniqueCode = R.SecurityRightsUniqueCode
-WHERE R.UserID = @UserID OR R.UserSecurityGroupID = @GroupID
+WHERE R.UserSecurityRightsHasPermission IN ('1', 'True')
+	AND ((R.UserID = @UserID AND ISNULL(@UserID, '') <> '')
+		OR (R.UserSecurityGroupID = @GroupID AND NOT EXISTS (SELECT * FROM tblUserSecurityRights U
+			WHERE U.UserID = @UserID AND U.SecurityRightsUniqueCode = R.SecurityRightsUniqueCode)))
 ORDER BY R.SecurityRightsUniqueCode
 GO
 
