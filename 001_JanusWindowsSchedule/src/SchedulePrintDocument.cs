@@ -93,7 +93,7 @@ namespace Janus.Windows.Schedule
 		private string footerCenter;
 		private Font scaleFont1;
 		private Font scaleFont2;
-		private MiniCalendar calendar;
+		private CalendarMonth calendar;
 		private int rowHeight;
 		private DayColumnCollection dayColumns;
 		private DayHeaderCollection dayHeaders;
@@ -676,7 +676,7 @@ namespace Janus.Windows.Schedule
 		{
 			try
 			{
-				calendar = new MiniCalendar();
+				calendar = new CalendarMonth();
 
 				SizeF size = g.MeasureString(global::b.a("ᒡᒡ"), this.scaleFont1);
 				Size daySize = new Size((int)size.Width, (int)size.Height);
@@ -697,8 +697,8 @@ namespace Janus.Windows.Schedule
 				int headerWidth = (int)(dayWidth * 0.66);
 
 				Rectangle r = new Rectangle(p.X, p.Y, (headerWidth*2) + (dayWidth*7), columnHeaderHeight);
-				calendar.SetCalendarBounds(r);
-				calendar.SetDateInformation(dayWidth, headerHeight, headerWidth, new Point(0,0));
+				calendar.SetHeaderBox(r);
+				calendar.SetBoldSize(dayWidth, headerHeight, r.Left, headerWidth, new Point(0,0));
 			}
 			catch
 			{}
@@ -727,12 +727,12 @@ namespace Janus.Windows.Schedule
 			format = null;
 		}
 
-		private void DrawCalendar(Graphics g, MiniCalendar calControl)
+		private void DrawCalendar(Graphics g, CalendarMonth calControl)
 		{
 
 			Rectangle calendarRect;
 			int j, i;
-			MiniCalendarCell dateInfo;
+			CalendarDay dateInfo;
 			RectangleF cr;
 
 			StringFormat format = new StringFormat();
@@ -748,8 +748,8 @@ namespace Janus.Windows.Schedule
 
 			for(i = 0; i < 7;i++)
 			{
-				dateInfo = calControl.GetDayHeader(i);
-				calendarRect = dateInfo.GetBounds();
+				dateInfo = calControl.DayHeader(i);
+				calendarRect = dateInfo.Bounds;
 				calendarRect.Height = calendarRect.Height - 1;
 				g.DrawLine(calenderLines, calendarRect.Left, calendarRect.Bottom, calendarRect.Right, calendarRect.Bottom);
 				cr = calendarRect;
@@ -760,20 +760,20 @@ namespace Janus.Windows.Schedule
 			{
 				for(i = 0; i < 7; i++)
 				{
-					dateInfo = calControl.GetCellDetails(j, i);
+					dateInfo = calControl.GetDay(j, i);
 					Font dateFont;
 					Brush s;
-					if(dateInfo.IsDimmed())
+					if(dateInfo.IsTrailing)
 						s = SystemBrushes.ControlDark;
 					else
 						s = appStringBrush;
-					calendarRect = dateInfo.GetBounds();
+					calendarRect = dateInfo.Bounds;
 					cr = calendarRect;
-					if(dateInfo.IsBoldedDate())
+					if(dateInfo.IsBolded)
 						dateFont=scaleFont2;
 					else
 						dateFont=scaleFont1;
-					g.DrawString(dateInfo.GetDisplayString(), dateFont, s, cr, format);
+					g.DrawString(dateInfo.Text, dateFont, s, cr, format);
 				}
 			}
 			format.Dispose();
@@ -821,9 +821,9 @@ namespace Janus.Windows.Schedule
 
 			calendar.SetYear(toDate.Year);
 			calendar.SetMonth(toDate.Month);
-			calendar.SetCalendarOptions(false, false, this.GetCalendarDayOfWeek(schedule.FirstDayOfWeek));
+			calendar.SetDaysOfCalendar(false, false, this.GetCalendarDayOfWeek(schedule.FirstDayOfWeek));
 
-			this.DrawString(g, calendar.GetLabelText(), scaleFont1, appStringBrush, calendar.GetLabelBounds(), StringAlignment.Center, StringAlignment.Center,  false);
+			this.DrawString(g, calendar.Text, scaleFont1, appStringBrush, calendar.HeaderBounds, StringAlignment.Center, StringAlignment.Center,  false);
 			this.DrawCalendar(g, calendar);
 
 			if(fromDate != DateTime.MinValue && fromDate.Month != toDate.Month)
@@ -833,9 +833,9 @@ namespace Janus.Windows.Schedule
 
 				calendar.SetYear(fromDate.Year);
 				calendar.SetMonth(fromDate.Month);
-				calendar.SetCalendarOptions(false, false, this.GetCalendarDayOfWeek(schedule.FirstDayOfWeek));
+				calendar.SetDaysOfCalendar(false, false, this.GetCalendarDayOfWeek(schedule.FirstDayOfWeek));
 
-				this.DrawString(g, calendar.GetLabelText(), scaleFont1, appStringBrush, calendar.GetLabelBounds(), StringAlignment.Center, StringAlignment.Center,  false);
+				this.DrawString(g, calendar.Text, scaleFont1, appStringBrush, calendar.HeaderBounds, StringAlignment.Center, StringAlignment.Center,  false);
 				this.DrawCalendar(g, calendar);
 			}
 		}
