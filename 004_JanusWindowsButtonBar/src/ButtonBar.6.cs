@@ -313,6 +313,35 @@ namespace Janus.Windows.ButtonBar
 		}
 		
 		/// <summary>
+		/// A repaint draws every group in its own state; the group under the pointer gets its hover
+		/// look back.
+		/// </summary>
+		private void OnGroupMouseInvalidated()
+		{
+			Point point = PointToClient(Cursor.Position);
+			if (ClientRectangle.Contains(point) && !clientArea.Contains(point))
+				g(this.b(point.X, point.Y));
+		}
+
+		/// <summary>
+		/// The brushes DrawString kept during the paint are released once it is done.
+		/// </summary>
+		private void OnAfterPaint()
+		{
+			if (tempBrushDark != null)
+			{
+				tempBrushDark.Dispose();
+				tempBrushDark = null;
+			}
+			if (tempBrushBright != null)
+			{
+				tempBrushBright.Dispose();
+				tempBrushBright = null;
+			}
+			drawStringColor = Color.Empty;
+		}
+
+		/// <summary>
 		/// Occurs when the component is resized. It invalidates certain areas so they will be repainted.
 		/// </summary>
 		/// <param name="e">An EventArgs that contains the data</param>

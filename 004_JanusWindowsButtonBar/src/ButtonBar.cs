@@ -226,6 +226,7 @@ namespace Janus.Windows.ButtonBar
 		private ButtonBarItem previousSelItem;
 		private Rectangle previousSelRect;
 		private Hashtable bitmapControl;
+		private Point imgLocation;
 
 		// The keys under which the events keep their handlers in Events.
 		private static readonly object SelectingGroupEvent = new object();

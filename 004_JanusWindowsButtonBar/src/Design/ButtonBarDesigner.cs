@@ -225,17 +225,17 @@ namespace Janus.Windows.ButtonBar.Design
 						}
 					}
 					
-					// Any failure from the popup or the maximize action is swallowed, so a click
+					// Any failure from scrolling down or up is swallowed, so a click
 					// can never break the designer.
 					try
 					{
-						if(buttonBar.MoreArea.Bounds.Contains(mousePoint) && buttonBar.MoreArea.IsEnabled)
+						if(buttonBar.secondaryHelper.Bounds.Contains(mousePoint) && buttonBar.secondaryHelper.c())
 						{
-							buttonBar.MorePopup();
+							buttonBar.Updationgroups();
 						}
-						if(buttonBar.MaxArea.Bounds.Contains(mousePoint) && buttonBar.MaxArea.IsEnabled)
+						if(buttonBar.primaryHelper.Bounds.Contains(mousePoint) && buttonBar.primaryHelper.c())
 						{
-							buttonBar.MaxButtonClick();
+							buttonBar.UpScroll();
 						}
 						
 					}

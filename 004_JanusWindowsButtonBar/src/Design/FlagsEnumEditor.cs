@@ -48,7 +48,7 @@ namespace Janus.Windows.ButtonBar.Design
 					editor.SetItemChecked(i,true);
 				}
 			}
-			editor.BorderStyle=BorderStyle.None;
+			editor.BorderStyle=System.Windows.Forms.BorderStyle.None;
 		}
 
 		/// <summary>

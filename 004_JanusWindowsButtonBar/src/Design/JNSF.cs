@@ -305,8 +305,8 @@ namespace Janus.Windows.ButtonBar.Design
     /// </summary>
     private void SaveCurrentButton_Click(object sender, EventArgs e)
     {
-      JNSE dialog = new JNSE();
-      dialog.a("");
+      SetKeyForm dialog = new SetKeyForm();
+      dialog.Key = "";
 
       if (dialog.ShowDialog() == DialogResult.OK)
       {
@@ -318,7 +318,7 @@ namespace Janus.Windows.ButtonBar.Design
 
         try
         {
-          layout.Key = dialog.a();
+          layout.Key = dialog.Key;
         }
         catch
         {

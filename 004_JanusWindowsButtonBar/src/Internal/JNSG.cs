@@ -20,6 +20,16 @@ namespace Janus.Windows.ButtonBar.Internal
       a(item, width, height);
     }
     /// <summary>
+    /// Takes the dragged item and an empty image of the given size for the caller to draw it
+    /// into (through a()); nothing is on the screen yet.
+    /// </summary>
+    internal void a(ButtonBarItem item, int width, int height)
+    {
+      this.dl = item;
+      this.bounds = new Rectangle(0, 0, width, height);
+      this.image = new Bitmap(Math.Max(1, width), Math.Max(1, height));
+    }
+    /// <summary>
     /// Grabs the screen area first, then draws over it. Reversing these steps would capture the
     /// image itself as the background.
     /// </summary>
