@@ -805,14 +805,12 @@ AS
 SELECT * FROM tblImportBatch WHERE ImportBatchUC = @ImportBatchUC
 GO
 
--- The rollback of an import: the batch goes with the records it brought in.
+-- The batch record and its teams; undoing an import deletes the batch's properties and contacts first, one by one
+-- through their own procedures (SRBLExcel).
 CREATE PROCEDURE usp_DeleteImportBatch
 	@ImportBatchUC int
 AS
 SET NOCOUNT ON
-DELETE FROM tblABookLocation WHERE ABookUniqueCode_FK IN (SELECT ABookUniqueCode FROM tblAddressBook WHERE ABookImportBatchUC_FK = @ImportBatchUC)
-DELETE FROM tblAddressBook WHERE ABookImportBatchUC_FK = @ImportBatchUC
-DELETE FROM tblProperty WHERE PropertyImportBatchUC_FK = @ImportBatchUC
 DELETE FROM tblImportBatchRelatedTeam WHERE ImportBatchUC_FK = @ImportBatchUC
 DELETE FROM tblImportBatch WHERE ImportBatchUC = @ImportBatchUC
 GO
