@@ -34,6 +34,21 @@ Public Class SRBLUserSecurityTests
         Call (New SRBLUserSecurity).CreateUser(userID, password, "User", New ZallaLix.clsAddressBookIndividual, True, "", "")
     End Sub
 
+    ' The first user as the program's start makes it (frmStartup), then logging in, against the
+    ' SQL Server stand-in and the installed database.
+    <Fact>
+    Public Sub CreatedUserLogsInWithItsPasswordOnly()
+        SRBLCommissionsTests.UseStandIn()
+        Dim userID As String = "u" & New Random().Next(100000, 999999)
+        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Jane", .LastName = "Doe", .WhoEntered = userID}
+        Dim bl As New SRBLUserSecurity
+        Assert.True(bl.CreateUser(userID, "secret", "Admin", contact, True, "", "", Nothing))
+        Assert.True(bl.AuthenticateUser(userID, "secret"))
+        Assert.Throws(Of SRBLExceptionUserNameAndPasswordMismatch)(Function() bl.AuthenticateUser(userID, "Secret"))
+        Assert.Throws(Of SRBLExceptionUserNameAndPasswordMismatch)(Function() bl.AuthenticateUser(userID & "x", "secret"))
+        Assert.Throws(Of SRBLExceptionUserNameAlreadyExists)(Function() bl.CreateUser(userID, "other", "Admin", contact, True, "", "", Nothing))
+    End Sub
+
     <Fact>
     Public Sub NewUserIsRefusedWithTheExceptionOfItsFault()
         Assert.Throws(Of SRBLExceptionUserIDContainsSpaces)(Sub() Create("john smith", "secret"))
@@ -51,6 +66,10 @@ End Class
 ''' </summary>
 Public Class SRBLCommissionsTests
     Public Sub New()
+        UseStandIn()
+    End Sub
+
+    Friend Shared Sub UseStandIn()
         ZallaLix.clsSYSATRAGlobal.DBServer = "127.0.0.1," & Environment.GetEnvironmentVariable("SQLSTUB_PORT")
         ZallaLix.clsSYSATRAGlobal.DBDatabase = "RealEstate2002"
         ZallaLix.clsSYSATRAGlobal.DBDecryptLogin = "sa"
