@@ -705,6 +705,88 @@ namespace Janus.Windows.Schedule
 			this.selectedAppointments.Clear();
 		}
 
+		/// <summary>
+		/// The visual style an area is drawn in: the one set for the area in VisualStyleAreas, else
+		/// the control's.
+		/// </summary>
+		internal VisualStyle GetVisualStyle(ScheduleArea area)
+		{
+			VisualStyle style = VisualStyle.Default;
+			ScheduleVisualStyleAreas areas = this.VisualStyleAreas;
+			switch (area)
+			{
+				case ScheduleArea.Headers: style = areas.HeadersStyle; break;
+				case ScheduleArea.TimeNavigator: style = areas.TimeNavigatorStyle; break;
+				case ScheduleArea.AllDayArea: style = areas.AllDayAreaStyle; break;
+				case ScheduleArea.GridLine: style = areas.GridLineStyle; break;
+				case ScheduleArea.ControlBorder: style = areas.ControlBorderStyle; break;
+				case ScheduleArea.AppointmetsBorder: style = areas.AppointmentsBorder; break;
+			}
+			return style == VisualStyle.Default ? this.VisualStyle : style;
+		}
+
+		internal VisualStyle GetAreaVisualStyle(ScheduleArea area) { return this.GetVisualStyle(area); }
+		internal VisualStyle GetAreaStyle(ScheduleArea area) { return this.GetVisualStyle(area); }
+		internal VisualStyle GetCachedVisualStyle(ScheduleArea area) { return this.GetVisualStyle(area); }
+
+		/// <summary>The base colour of a visual style.</summary>
+		internal Color GetVisualColor(VisualStyle style)
+		{
+			return style == VisualStyle.Office2003 ? JNSAU.bbb() : SystemColors.Control;
+		}
+
+		/// <summary>The owners whose columns the day view shows.</summary>
+		internal ArrayList SelectedCalendars
+		{
+			get { return this.visibleOwners; }
+		}
+
+		/// <summary>The appointment items of the day view.</summary>
+		internal ArrayList UsersControls
+		{
+			get { return this.dayItems; }
+		}
+
+		/// <summary>Before the header strip paints, the appointments are laid out when they changed.</summary>
+		internal void OnAppPaintBefore(Graphics graphics)
+		{
+			if (this.appointmentsLayoutDirty)
+				this.Invalidate();
+		}
+
+		/// <summary>Fills an area in the header style (the themed look is drawn where the system has one).</summary>
+		internal void DrawVisualThemesElement(Graphics graphics, Rectangle bounds)
+		{
+			Brush brush = this.HeadersFormatStyle.GetBackgroundBrush(bounds);
+			if (brush != null)
+				graphics.FillRectangle(brush, bounds);
+		}
+
+		internal void DrawAllDayAreaThemesElement(Graphics graphics, Rectangle bounds)
+		{
+			Brush brush = this.AllDayAreaBackgroundStyle.GetBackgroundBrush(bounds);
+			if (brush != null)
+				graphics.FillRectangle(brush, bounds);
+		}
+
+		/// <summary>Draws a day or owner header: its background, border and centred caption.</summary>
+		internal void DrawAppHeader(Graphics graphics, JNSAJ header, bool parentActive, string text, bool drawBorder, Rectangle bounds, bool dayView)
+		{
+			ScheduleFormatStyle style = header != null && header.Selected ? this.HeadersFormatStyle.Intersect(this.SelectedFormatStyle) : this.HeadersFormatStyle;
+			Brush back = style.GetBackgroundBrush(bounds);
+			if (back != null)
+				graphics.FillRectangle(back, bounds);
+			if (drawBorder)
+				ControlPaint.DrawBorder3D(graphics, bounds, Border3DStyle.RaisedInner);
+			StringFormat format = new StringFormat();
+			format.Alignment = StringAlignment.Center;
+			format.LineAlignment = StringAlignment.Center;
+			format.Trimming = StringTrimming.EllipsisCharacter;
+			format.FormatFlags |= StringFormatFlags.NoWrap;
+			graphics.DrawString(text, style.GetFont(this.Font), style.GetForeBrush(this.ForeColor), bounds, format);
+			format.Dispose();
+		}
+
 		/// <summary>The time of day the day view starts at.</summary>
 		internal TimeSpan DayStartTime
 		{
