@@ -37,17 +37,17 @@ namespace Janus.Windows.TimeLine
 
 		protected override void Dispose(bool disposing)
 		{
-			// toolTip and acr are released on both the Dispose and the finalizer path; the component
+			// toolTip and hoverTracker are released on both the Dispose and the finalizer path; the component
 			// container components only when disposing is true.
 			if (toolTip != null)
 			{
 				toolTip.Dispose();
 				toolTip = null;
 			}
-            if (acr != null)
+            if (hoverTracker != null)
             {
-                acr.Dispose();
-                acr = null;
+                hoverTracker.Dispose();
+                hoverTracker = null;
             }
 			if(disposing)
 			{

@@ -5,13 +5,13 @@ using System.Drawing;
 namespace Janus.Windows.TimeLine.Design
 {
 	/// <summary>
-	/// Hosts a FilterEditor inside a clipping panel and scrolls it by moving the editor to negative
+	/// Hosts a filter editor (JNSJ) inside a clipping panel and scrolls it by moving the editor to negative
 	/// offsets. The editor's 2,4 start offset forms the margin that PanelBounds and SetScrollH and
 	/// SetScrollV add back.
 	/// </summary>
 	internal class ScrollablePanel : ScrollableBase
 	{
-		private FilterEditor pnlControl;
+		private JNSJ pnlControl;
 		private Panel pnlScrolling;
 		private EventHandler SelectedFilterChangedEvent;
 		private EventHandler ChangedEvent;
@@ -27,14 +27,14 @@ namespace Janus.Windows.TimeLine.Design
 		private void InitControl()
 		{
 			this.pnlScrolling = new System.Windows.Forms.Panel();
-			this.pnlControl = new FilterEditor();
+			this.pnlControl = new JNSJ();
 
 			// Scrolling
 			this.pnlControl.Location = new System.Drawing.Point(2, 4);
 			this.pnlControl.Resize += new EventHandler(pnlControl_Resize);
-			this.pnlControl.SelectedFilterChanged += new EventHandler(pnlControl_SelectedFilterChanged);
-			this.pnlControl.Changed += new EventHandler(pnlControl_Changed);
-			this.pnlControl.FocusedControlChanged += new EventHandler(pnlControl_FocusedControlChanged);
+			this.pnlControl.SelectedFilterConditionChanged += new EventHandler(pnlControl_SelectedFilterChanged);
+			this.pnlControl.FilterChanged += new EventHandler(pnlControl_Changed);
+			this.pnlControl.ActiveControlChanged += new EventHandler(pnlControl_FocusedControlChanged);
 			this.pnlScrolling.Controls.Add(this.pnlControl);
 			this.Controls.Add(this.pnlScrolling);
 			
@@ -45,7 +45,7 @@ namespace Janus.Windows.TimeLine.Design
 
 		private void pnlControl_FocusedControlChanged(object sender, EventArgs e)
 		{
-			Control ctrl = pnlControl.FocusedControl;
+			Control ctrl = pnlControl.GetActiveControl();
 			this.EnsureVisible(ctrl);
 		}
 
@@ -291,27 +291,27 @@ namespace Janus.Windows.TimeLine.Design
 
 		public TimeLineFilterCondition GetFilter()
 		{
-			return this.pnlControl.GetFilter();
+			return this.pnlControl.FilterCondition;
 		}
 
 		public void SetFilter(TimeLineFilterCondition filter)
 		{
-			this.pnlControl.SetFilter(filter);
+			this.pnlControl.FilterCondition = filter;
 		}
 
 		public TimeLine GetCurrentValue()
 		{
-			return this.pnlControl.GetCurrentValue();
+			return this.pnlControl.TimeLine;
 		}
 
 		public void SetCurrentValue(TimeLine currentValue)
 		{
-			this.pnlControl.SetCurrentValue(currentValue);
+			this.pnlControl.TimeLine = currentValue;
 		}
 
 		public TimeLineFilterCondition GetSelectedFilter()
 		{
-			return this.pnlControl.SelectedFilter;
+			return this.pnlControl.SelectedFilterCondition;
 		}
 
 		/// <summary>
@@ -319,8 +319,8 @@ namespace Janus.Windows.TimeLine.Design
 		/// </summary>
 		public void SetSelectedFilter(TimeLineFilterCondition filter)
 		{
-			this.pnlControl.SelectedFilter = filter;
-			Control pnl = this.pnlControl.FindControlForFilter(filter);
+			this.pnlControl.SelectedFilterCondition = filter;
+			Control pnl = this.pnlControl.FindFilterRow(filter);
 			if (pnl != null)
 			{
 				EnsureVisible(pnl);

@@ -114,8 +114,8 @@ namespace Janus.Windows.TimeLine.Design
     internal class TimeLineFilterEditorPanel : UserControl
     {
         private Splitter horizontalSplitter;
-        private TimeLineFilterEditor filterEditor;
-        private TimeLineFilterGroupControl filterGroup;
+        private FilterConditionControl filterEditor;
+        private ScrollablePanel filterGroup;
         private Panel pnlMain;
         private Button buttonMatchFormats;
         private Button buttonDeleteGroup;
@@ -131,11 +131,11 @@ namespace Janus.Windows.TimeLine.Design
         {
             get
             {
-                return this.filterGroup.FilterGroup;
+                return this.filterGroup.GetFilter();
             }
             set
             {
-                this.filterGroup.FilterGroup = value;
+                this.filterGroup.SetFilter(value);
                 // Assigning a filter refreshes the text view and button states and raises
                 // FilterChanged, even when the same instance is set again.
                 this.UpdateFilterState(EventArgs.Empty);
@@ -149,11 +149,11 @@ namespace Janus.Windows.TimeLine.Design
         {
             get
             {
-                return this.filterGroup.TimeLine;
+                return this.filterGroup.GetCurrentValue();
             }
             set
             {
-                this.filterGroup.TimeLine = value;
+                this.filterGroup.SetCurrentValue(value);
             }
         }
 
@@ -205,10 +205,10 @@ namespace Janus.Windows.TimeLine.Design
         /// </summary>
         private void InitializeComponent()
         {
-            this.filterEditor = new Janus.Windows.TimeLine.TimeLineFilterEditor();
+            this.filterEditor = new FilterConditionControl();
             this.horizontalSplitter = new System.Windows.Forms.Splitter();
             this.pnlMain = new System.Windows.Forms.Panel();
-            this.filterGroup = new Janus.Windows.TimeLine.TimeLineFilterGroupControl();
+            this.filterGroup = new ScrollablePanel();
             this.buttonMatchFormats = new System.Windows.Forms.Button();
             this.buttonDeleteGroup = new System.Windows.Forms.Button();
             this.buttonAddGroup = new System.Windows.Forms.Button();
@@ -219,11 +219,11 @@ namespace Janus.Windows.TimeLine.Design
 			// filterEditor
 			// 
 			this.filterEditor.Dock = System.Windows.Forms.DockStyle.Top;
-			this.filterEditor.Filter = null;
+			this.filterEditor.SetValue(null);
 			this.filterEditor.ForeColor = System.Drawing.SystemColors.WindowText;
 			this.filterEditor.Location = new System.Drawing.Point(1, 1);
 			this.filterEditor.Name = "filterEditor";
-			this.filterEditor.SelectedGroupFilter = null;
+			this.filterEditor.SetSelectedValue(null);
 			this.filterEditor.Size = new System.Drawing.Size(573, 39);
 			this.filterEditor.TabIndex = 0;
 			this.filterEditor.Text = "TimeLineFilterEditor";
@@ -256,18 +256,18 @@ namespace Janus.Windows.TimeLine.Design
             this.filterGroup.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) | System.Windows.Forms.AnchorStyles.Left)
                         | System.Windows.Forms.AnchorStyles.Right)));
             this.filterGroup.BorderStyle = Janus.Windows.TimeLine.BorderStyle.Flat;
-            this.filterGroup.FilterGroup = null;
+            this.filterGroup.SetFilter(null);
             this.filterGroup.FlatBorderColor = System.Drawing.SystemColors.ControlDark;
             this.filterGroup.Location = new System.Drawing.Point(4, 27);
             this.filterGroup.Name = "filterGroup";
-            this.filterGroup.TimeLine = null;
-            this.filterGroup.SelectedConditionGroup = null;
+            this.filterGroup.SetCurrentValue(null);
+            this.filterGroup.SetSelectedFilter(null);
             this.filterGroup.Size = new System.Drawing.Size(564, 328);
             this.filterGroup.TabIndex = 11;
             this.filterGroup.Text = "TimeLineFilterGroup";
             this.filterGroup.ThemedAreas = ThemedArea.None;
-            this.filterGroup.SelectionChanged += new System.EventHandler(this.filterGroup_SelectionChanged);
-            this.filterGroup.FilterChanged += new System.EventHandler(this.OnConditionTextChanged);
+            this.filterGroup.SelectedFilterChanged += new System.EventHandler(this.filterGroup_SelectionChanged);
+            this.filterGroup.Changed += new System.EventHandler(this.OnConditionTextChanged);
             this.buttonMatchFormats.FlatStyle = System.Windows.Forms.FlatStyle.Popup;
             this.buttonMatchFormats.Location = new System.Drawing.Point(376, 0);
             this.buttonMatchFormats.Name = "buttonMatchFormats";
@@ -333,7 +333,7 @@ namespace Janus.Windows.TimeLine.Design
         /// </summary>
         private void UpdateFilterState(EventArgs e)
         {
-            this.filterEditor.Filter = this.Filter;
+            this.filterEditor.SetValue(this.Filter);
 
             // Match Formats stays enabled for a composite filter even when it reports itself
             // empty.
@@ -355,13 +355,13 @@ namespace Janus.Windows.TimeLine.Design
             // The same instance is cleared and reassigned so the group control rebuilds its
             // display from the emptied filter.
             group.Clear();
-            this.filterGroup.FilterGroup = group;
+            this.filterGroup.SetFilter(group);
         }
 
         private void filterGroup_SelectionChanged(object sender, EventArgs e)
         {
-            TimeLineFilterCondition filter=this.filterGroup.SelectedConditionGroup;
-            this.filterEditor.SelectedGroupFilter = filter;
+            TimeLineFilterCondition filter=this.filterGroup.GetSelectedFilter();
+            this.filterEditor.SetSelectedValue(filter);
 
             // With nothing selected only a top-level condition can be added; nesting and deleting
             // need a selection.
@@ -383,49 +383,49 @@ namespace Janus.Windows.TimeLine.Design
 		{
 			// The first click only creates the root condition; later clicks append children to it
 			// and select the new child.
-			if(this.filterGroup.FilterGroup==null)
+			if(this.filterGroup.GetFilter()==null)
 			{
-				this.filterGroup.FilterGroup=new TimeLineFilterCondition();
+				this.filterGroup.SetFilter(new TimeLineFilterCondition());
 				return;
 			}
 			
-            TimeLineFilterCondition filterGroup = this.filterGroup.FilterGroup;            
+            TimeLineFilterCondition filterGroup = this.filterGroup.GetFilter();            
 			TimeLineFilterCondition newCondition= new TimeLineFilterCondition();
 			filterGroup.AddCondition(newCondition);
 			// Reassigning the same root forces the group control to rebuild after the tree was
 			// changed in place.
-			this.filterGroup.FilterGroup = filterGroup;
-			this.filterGroup.SelectedConditionGroup = newCondition;
+			this.filterGroup.SetFilter(filterGroup);
+			this.filterGroup.SetSelectedFilter(newCondition);
 		}
 		
 		private void Button2_Click(object sender, System.EventArgs e)
 		{
-            if (this.filterGroup.FilterGroup != null)
+            if (this.filterGroup.GetFilter() != null)
             {
-                TimeLineFilterCondition selectedTreeConditionGroup = this.filterGroup.SelectedConditionGroup;
+                TimeLineFilterCondition selectedTreeConditionGroup = this.filterGroup.GetSelectedFilter();
                 TimeLineFilterCondition newConditionGroup = new TimeLineFilterCondition();
                 // Assumes a selected condition; the button is disabled when the selection is null.
                 selectedTreeConditionGroup.AddCondition(newConditionGroup);
-                this.filterGroup.FilterGroup = this.filterGroup.FilterGroup;
-                this.filterGroup.SelectedConditionGroup = newConditionGroup;
+                this.filterGroup.SetFilter(this.filterGroup.GetFilter());
+                this.filterGroup.SetSelectedFilter(newConditionGroup);
             }			
 		}
 
 		private void Button3_Click(object sender, System.EventArgs e)
 		{			
-            if (this.filterGroup.FilterGroup != null)
+            if (this.filterGroup.GetFilter() != null)
             {                
-                TimeLineFilterCondition tflcg = this.filterGroup.SelectedConditionGroup;
+                TimeLineFilterCondition tflcg = this.filterGroup.GetSelectedFilter();
                 // Deleting the root clears the whole filter, since the root has no parent to
                 // remove it from.
-                if (tflcg == this.filterGroup.FilterGroup)
+                if (tflcg == this.filterGroup.GetFilter())
                 {
-                    this.filterGroup.FilterGroup = null;
+                    this.filterGroup.SetFilter(null);
                     return;
                 }
 
                 tflcg.parentConditionGroup.GroupConditions.RemoveCondition(tflcg);
-                this.filterGroup.FilterGroup = this.filterGroup.FilterGroup;
+                this.filterGroup.SetFilter(this.filterGroup.GetFilter());
             }
         }
     }

@@ -8,6 +8,17 @@ using Janus.Windows.TimeLine;
 namespace Janus.Windows.TimeLine.Internal
 {
 	/// <summary>
+	/// Tracks the item under the mouse for the TimeLine. The TimeLine holds one in hoverTracker and
+	/// releases it on Dispose; nothing creates one, so Dispose is all it is asked for.
+	/// </summary>
+	internal class HoverTracker : IDisposable
+	{
+		public void Dispose()
+		{
+		}
+	}
+
+	/// <summary>
 	/// Orders rows by each group value in turn, then by start time, then by item ID.
 	/// </summary>
 	internal class TimeLineComparer : IComparer 
