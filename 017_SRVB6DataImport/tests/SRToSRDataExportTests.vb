@@ -102,7 +102,11 @@ Public Class SRToSRDataExportTests
             Assert.True(export.ExportRealEstate2002(specs))
             Assert.Equal(Path.Combine(Path.GetTempPath(), newinfo.DBDatabase) & "\bin\", Registry.GetValue(key, "NetworkServer", Nothing))
         Finally
-            If before IsNot Nothing Then Registry.SetValue(key, "NetworkServer", before)
+            If before IsNot Nothing Then
+                Registry.SetValue(key, "NetworkServer", before)
+            Else
+                Registry.LocalMachine.OpenSubKey("SOFTWARE\TalneVio LLC\TalneVio\Database", True).DeleteValue("NetworkServer")
+            End If
         End Try
 
         For Each name As String In {"Wells", "Reyes"}
