@@ -578,7 +578,8 @@ AS
 SET NOCOUNT ON
 DECLARE @uc int, @n int
 SET @n = 0
-DECLARE c CURSOR LOCAL FOR SELECT PriorityUC FROM tblPriorities ORDER BY CAST(PriorityOrder AS int), PriorityUC
+DECLARE c CURSOR LOCAL FOR SELECT PriorityUC FROM tblPriorities
+	ORDER BY CASE WHEN ISNUMERIC(PriorityOrder) = 1 THEN CAST(PriorityOrder AS int) END, PriorityUC
 OPEN c
 FETCH NEXT FROM c INTO @uc
 WHILE @@FETCH_STATUS = 0
