@@ -610,7 +610,7 @@ namespace Janus.Windows.TimeLine
 			// one entry, the method returns without clearing selectedItems.
 			if ( selectedGroup != null )
 			{
-				if ( row.a() )
+				if ( row.IsSelected )
 				{
 					if ( selectedItems.Count == 1 )
 					{
@@ -694,13 +694,13 @@ namespace Janus.Windows.TimeLine
 
 			if ( row != null )
 			{
-				if ( row.RowType == RowType.Group || row.a() != null )
+				if ( row.RowType == RowType.Group || row.GroupRow != null )
 				{
 					// Double-clicks inside row.c() are ignored here; base.OnDoubleClick still runs
 					// at the end.
 					if ( !row.GroupRowRectangle.Contains( pt.X, pt.Y ) )
 					{
-						if ( row.a() != null )
+						if ( row.GroupRow != null )
 						{
 							if ( AllowExpandRowHeader )
 							{
@@ -719,7 +719,7 @@ namespace Janus.Windows.TimeLine
 						else
 						{
 							// t() and H() run after the toggle and before the repaint.
-							row.Node.a( !row.c() );
+							row.Node.a( !row.Expanded );
 
 							t();
 							H();

@@ -449,13 +449,13 @@ namespace Janus.Windows.TimeLine
 					else
 					{
 						// Inner rows are indented by groupIndent pixels per level.
-						int left = this.ClientRectangle.Left + (groupIndent * currentRow.InnerRowLevel);
+						int left = this.ClientRectangle.Left + (groupIndent * currentRow.GroupIndex);
 						//Dibujar RowHeader
 						if (currentRow.Parent != null)
 						{
 							if (currentRow.Bounds.IsEmpty == false)
 							{
-								PaintRowHeader(g, rowTop, startingY, currentRow, currentRow.Parent, previousRow, stringFormat, rowHeaderIsThemed, visualStyleRowHeader, defaultRowHeaderStyle, viewRectangle);
+								PaintRowHeader(g, rowTop, startingY, currentRow, currentRow.GroupRow, previousRow, stringFormat, rowHeaderIsThemed, visualStyleRowHeader, defaultRowHeaderStyle, viewRectangle);
 							}
 						}
 
@@ -464,7 +464,7 @@ namespace Janus.Windows.TimeLine
 						currentRow.SetBounds(innerRowRectangle);
 
 
-						PaintRowBackground(g, ClientRectangle, currentRow, rowTop, currentRow.InnerRowLevel, groupRowIsThemed, defaultGroupRowStyle, false);
+						PaintRowBackground(g, ClientRectangle, currentRow, rowTop, currentRow.GroupIndex, groupRowIsThemed, defaultGroupRowStyle, false);
 					}
 
 
@@ -486,12 +486,12 @@ namespace Janus.Windows.TimeLine
 						{
 							rowTop -= ((topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1));
 							//Dibujar RowHeader
-							if (currentRow.Parent != null)
+							if (currentRow.GroupRow != null)
 							{
 								if (currentRow.Bounds.IsEmpty == false)
 								{
 									PaintRowHeader(g, rowTop, startingY, currentRow, 
-										currentRow.Parent, previousRow, 
+										currentRow.GroupRow, previousRow, 
 										stringFormat, rowHeaderIsThemed, visualStyleRowHeader,
 										defaultGroupRowStyle, viewRectangle);
 								}
@@ -847,9 +847,9 @@ namespace Janus.Windows.TimeLine
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
 				RowInfo parentRow = GetRowInfo(item.ParentRow);
-				if (parentRow != null && parentRow.RowType == RowType.Record && parentRow.Parent.RowInfo != null)
+				if (parentRow != null && parentRow.RowType == RowType.Record && parentRow.Parent != null)
 				{
-					parentRow = parentRow.Parent.RowInfo;
+					parentRow = parentRow.Parent;
 				}
 				return this.GetGroupRow(item.GetValue(Groups[groups.Count - 1].Field), groups.Count - 1, parentRow);
 			}
@@ -899,7 +899,7 @@ namespace Janus.Windows.TimeLine
 			RowInfo parentRowInfo = null;
 			if (parentrow != null)
 			{
-				parentRowInfo = parentrow.ParentInfo;
+				parentRowInfo = parentrow.Parent;
 			}
 
 			return GetGroupRow(value, index, parentValue, parentRowInfo);
@@ -1180,7 +1180,7 @@ namespace Janus.Windows.TimeLine
 					14);
 				groupRowLeft = 16;
 			}
-			currentRow.ButtonLocation = groupButtonBounds;
+			currentRow.GroupRowRectangle = groupButtonBounds;
 
 
 			TimeLineFormatStyle defaultRowHeaderStyle = formatStyle;
@@ -1327,7 +1327,7 @@ namespace Janus.Windows.TimeLine
 					this.appearance,
 					defaultRowHeaderStyle,
 					visualStyle,
-					currentRow.Info.IsExpanded,
+					currentRow.Expanded,
 					true,
 					rowHeaderIsThemed,
 					currentRow.Pressed);

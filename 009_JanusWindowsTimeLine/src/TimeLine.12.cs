@@ -24,14 +24,14 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
-			RowInfoCollection collection = jnsq.Node.Item;
+			object collection = jnsq.Node.Item;
 			int num = group.Index;
-			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.a());
+			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.Parent);
 			
 			int num2 = rectangle.Left + this.groupIndent * num;
 			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
 			Rectangle rect3 = new Rectangle(num2 + (this.groupIndent - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
-			jnsq.a(rect2);
+			jnsq.SetBounds(rect2);
 			jnsq.GroupRowRectangle = rect3;
 			TimeLineFormatStyle formatStyle2 = formatStyle;
 			// Style precedence is base, then group, then row, and the selection style last, so
@@ -47,7 +47,7 @@ namespace Janus.Windows.TimeLine
 			// Taken before the selection styles are merged, so the expand glyph is drawn without
 			// selection colours.
 			TimeLineFormatStyle timeLineFormatStyle = formatStyle2;
-			if (jnsq.a())
+			if (jnsq.IsSelected)
 			{
 				// The selection style applies when the control has focus or HideSelection is
 				// Highlight. An unfocused control uses selectedInactiveFormatStyle only with HighlightInactive and
@@ -119,7 +119,7 @@ namespace Janus.Windows.TimeLine
 					graphics.DrawLine(pen, num3, number, num3, number + this.RowHeight - 1);
 				}
 			}
-			if (isGroupSelected && !jnsq.a())
+			if (isGroupSelected && !jnsq.IsSelected)
 			{
 				graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rect2, visualStyle), rect2);
 			}
@@ -174,7 +174,7 @@ namespace Janus.Windows.TimeLine
 			{
 				timeLineFormatStyle.ForeColor = this.ForeColor;
 			}
-			this.a(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.c(), false, isGroupSelected, jnsq.b());
+			this.a(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.Expanded, false, isGroupSelected, jnsq.Pressed);
 			formatStyle2.ResetCache();
 			timeLineFormatStyle.ResetCache();
 		}

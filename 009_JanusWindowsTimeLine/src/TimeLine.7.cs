@@ -649,7 +649,7 @@ namespace Janus.Windows.TimeLine
 			stringFormat.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			string stringToUse = global::b.a("");
 			TimeLineFormatStyle currentFormatStyle = new TimeLineFormatStyle(itemFormatStyle);
-			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.c();
+			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.Expanded;
 			bool cancelPresort = ShowLastGroupAsRowHeader && groups.Count > 0;
 			int numRowsBeforeUpdate = tierRenderer.Count;
 			foreach (RowNode tmpi in Rs)
@@ -706,8 +706,8 @@ namespace Janus.Windows.TimeLine
 						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
-							TimeLineGroupRow jCourse = this.a(dt.Node.Item, hr, dt.a());
-							jZw.a(jCourse);
+							TimeLineGroupRow jCourse = this.a(dt.Node.Item, hr, dt.Parent);
+							jZw.GroupRow = jCourse;
 						}
 						JNSS Dn = wUnavailable.a();
 						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
@@ -752,7 +752,7 @@ namespace Janus.Windows.TimeLine
 					TgroupRow1.GroupRowHeaderRectangle = Rectangle.Empty;
 				}
 			}
-			dt.a(W);
+			dt.RowCount = W;
 
 			currentFormatStyle.ResetCache();
 		}

@@ -675,7 +675,7 @@ namespace Janus.Windows.TimeLine
 			RowNode currentItem = null;
 			RowNode nextItem = null;
 
-			if (searchArea != null && searchArea.a() != null)
+			if (searchArea != null && searchArea.Node != null)
 			{
 				if (searchArea.Node.Children.Group == null)
 				{
@@ -683,7 +683,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					currentItem = searchArea.a();
+					currentItem = searchArea.Node;
 					items = this.rowCache;
 				}
 			}
@@ -756,7 +756,7 @@ namespace Janus.Windows.TimeLine
 					if (this.focusedRow != null)
 					{
 						this.b(this.focusedRow);
-						this.ScrollIntoView(this.focusedRow.a());
+						this.ScrollIntoView(this.focusedRow.Node);
 					}
 				}
 			}
@@ -768,7 +768,7 @@ namespace Janus.Windows.TimeLine
 			RowNode currentItem = null;
 			RowNode nextItem = null;
 
-			if (searchArea != null && searchArea.a() != null)
+			if (searchArea != null && searchArea.Node != null)
 			{
 				if (searchArea.Node.Children.Group == null)
 				{
@@ -776,7 +776,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					currentItem = searchArea.a();
+					currentItem = searchArea.Node;
 					items = this.rowCache;
 				}
 			}
@@ -855,7 +855,7 @@ namespace Janus.Windows.TimeLine
 						if (this.focusedRow != null)
 						{
 							this.b(this.focusedRow);
-							this.ScrollIntoView(this.focusedRow.a());
+							this.ScrollIntoView(this.focusedRow.Node);
 						}
 					}
 				}
@@ -1545,7 +1545,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (areaResult.RowType == RowType.Group)
 					{
-						return this.a(areaResult.Node.Item, areaResult.c(), areaResult.a());
+						return this.a(areaResult.Node.Item, areaResult.Node.Level, areaResult.Parent);
 					}
 					else
 					{
@@ -1556,7 +1556,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (areaResult.RowType == RowType.Group)
 							{
-								return this.a(areaResult.Node.Item, areaResult.c(), areaResult.a());
+								return this.a(areaResult.Node.Item, areaResult.Node.Level, areaResult.Parent);
 							}
 							areaResult = areaResult.Parent;
 						}
@@ -1584,7 +1584,7 @@ namespace Janus.Windows.TimeLine
 				{
 					// When areas overlap, the first one in visibleRows that contains the point wins. A
 					// null visibleRows or no hit gives null.
-					if (area.a().Contains(x, y))
+					if (area.Bounds.Contains(x, y))
 					{
 						areaResult = area;
 						break;

@@ -57,7 +57,7 @@ namespace Janus.Windows.TimeLine
                         {
                             if (row.RowType == RowType.Group)
                             {
-                                if (row.ExpandFishbowl.Contains(x, y))
+                                if (row.GroupRowRectangle.Contains(x, y))
                                 {
                                     return TimeLineArea.ExpandBox;
                                 }
@@ -70,7 +70,7 @@ namespace Janus.Windows.TimeLine
                             {
                                 if (row.GroupRow != null)
                                 {
-                                    if (row.ExpandFishbowl.Contains(x, y))
+                                    if (row.GroupRowRectangle.Contains(x, y))
                                     {
                                         return TimeLineArea.ExpandBox;
                                     }
@@ -371,14 +371,14 @@ namespace Janus.Windows.TimeLine
                         // Only the expand box is repainted, and only when themed group rows are
                         // drawn.
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(this.hotRow.ExpandFishbowl);
+                            this.Invalidate(this.hotRow.GroupRowRectangle);
                     }
 					this.hotRow = value;
 					if (this.hotRow != null)
                     {
 						this.hotRow.RowIsHot = true;
                         if (ShouldApplyTheme(ThemedArea.GroupRows))
-                            this.Invalidate(this.hotRow.ExpandFishbowl);
+                            this.Invalidate(this.hotRow.GroupRowRectangle);
                     }
 				}
 			} 
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.TimeLine
 				RowInfo hotRow = GetAreaAt(e.X,e.Y);
 				if (hotRow != null && (hotRow.RowType == RowType.Group || hotRow.GroupRow != null))
 				{
-					if (hotRow.ExpandFishbowl.Contains(e.X,e.Y))
+					if (hotRow.GroupRowRectangle.Contains(e.X,e.Y))
 					{
 						this.HotRow = hotRow;
 						return;

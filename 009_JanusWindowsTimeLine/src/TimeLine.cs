@@ -1130,7 +1130,7 @@ namespace Janus.Windows.TimeLine
 
                 case Keys.Subtract:
                     // key: Subtract
-                    if (this.focusedRow.RowType == RowType.Group && this.focusedRow.c())
+                    if (this.focusedRow.RowType == RowType.Group && this.focusedRow.Expanded)
                     {
                         this.focusedRow.Node.Expanded = false;
 
@@ -1142,7 +1142,7 @@ namespace Janus.Windows.TimeLine
 
                 case Keys.Add:
                     // key: Add
-                    if (this.focusedRow.RowType == RowType.Group && !this.focusedRow.c())
+                    if (this.focusedRow.RowType == RowType.Group && !this.focusedRow.Expanded)
                     {
                         this.focusedRow.Node.Expanded = true;
 
@@ -1156,7 +1156,7 @@ namespace Janus.Windows.TimeLine
                     // key combo: Left (Arrow)
                     if (this.focusedRow.RowType == RowType.Group)
                     {
-                        if (this.focusedRow.c())
+                        if (this.focusedRow.Expanded)
                         {
                             this.focusedRow.Node.Expanded = false;
 
@@ -1200,7 +1200,7 @@ namespace Janus.Windows.TimeLine
                     // key combo: Right (Arrow)
                     if (this.focusedRow.RowType == RowType.Group)
                     {
-                        if (!this.focusedRow.c())
+                        if (!this.focusedRow.Expanded)
                         {
                             this.focusedRow.Node.Expanded = true;
                             t();

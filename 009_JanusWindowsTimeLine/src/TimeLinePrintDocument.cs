@@ -1006,7 +1006,7 @@ namespace Janus.Windows.TimeLine
             TimeLineFormatStyle style = new TimeLineFormatStyle(timeLine.ItemsFormatStyle);
             // A collapsed header group packs all its items into one lane, unless collapsed rows
             // are printed in full.
-            bool singleRow = timeLine.ShowLastGroupAsRowHeader && timeLine.Groups.Count > 0 && !parent.c();
+            bool singleRow = timeLine.ShowLastGroupAsRowHeader && timeLine.Groups.Count > 0 && !parent.Expanded;
             bool hasRowHeaders = timeLine.ShowLastGroupAsRowHeader && timeLine.Groups.Count > 0;
             if (PrintCollapsedRows)
             {
@@ -1065,8 +1065,8 @@ namespace Janus.Windows.TimeLine
                         newRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Record, level, parent);
                         if (hasRowHeaders && parent != null)
                         {
-                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.Item, level, parent.a());
-                            newRow.a(groupRow);
+                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.Item, level, parent.Parent);
+                            newRow.GroupRow = groupRow;
                         }
                         JNSS newLane = lanes.a();
                         duration = timeLine.a(startTime, endTime);
@@ -1102,7 +1102,7 @@ namespace Janus.Windows.TimeLine
                     row.GroupRowHeaderRectangle = System.Drawing.Rectangle.Empty;
                 }
             }
-            parent.a(rowCount);
+            parent.RowCount = rowCount;
             style.ResetCache();
         }
         /// <summary>
@@ -1579,14 +1579,14 @@ namespace Janus.Windows.TimeLine
                         }
                         else
                         {
-                            if (row.a() != null)
+                            if (row.GroupRow != null)
                             {
                                 if (row.GroupRowHeaderRectangle != System.Drawing.Rectangle.Empty)
                                 {
-                                    PaintRowHeader(g, top, rowsTop, row, row.a(), previousRow, stringFormat, headerStyle, bounds);
+                                    PaintRowHeader(g, top, rowsTop, row, row.GroupRow, previousRow, stringFormat, headerStyle, bounds);
                                 }
                             }
-                            timeLine.a(g, area, row, top, row.c(), false, groupStyle, !grayShading);
+                            timeLine.PaintRowBackground(g, area, row, top, row.GroupIndex, false, groupStyle, !grayShading);
                         }
                         // Rows overlap by one pixel so borders are shared.
                         top += rowHeight - 1;
@@ -1597,7 +1597,7 @@ namespace Janus.Windows.TimeLine
                         // A row header starting on an earlier page can span onto this one. It is
                         // painted shifted up so its top lies above the page, and PaintRowHeader
                         // clamps the visible content.
-                        if (row.a() != null)
+                        if (row.GroupRow != null)
                         {
                             // Converts the header height into a row count to see whether it
                             // reaches the current row.
@@ -1606,7 +1606,7 @@ namespace Janus.Windows.TimeLine
                                 top -= (currentRow - index) * (rowHeight - 1);
                                 if (row.GroupRowHeaderRectangle != System.Drawing.Rectangle.Empty)
                                 {
-                                    PaintRowHeader(g, top, rowsTop, row, row.a(), previousRow, stringFormat, groupStyle, bounds);
+                                    PaintRowHeader(g, top, rowsTop, row, row.GroupRow, previousRow, stringFormat, groupStyle, bounds);
                                 }
                                 top += (currentRow - index) * (rowHeight - 1);
                             }
@@ -1653,13 +1653,13 @@ namespace Janus.Windows.TimeLine
         {
             object value = row.Node.Item;
             int level = group.Index;
-            TimeLineGroupRow groupRow = timeLine.a(value, level, row.a());
+            TimeLineGroupRow groupRow = timeLine.a(value, level, row.Parent);
             int left = area.Left + timeLine.GroupIndent * level;
             System.Drawing.Rectangle rowBounds = new Rectangle(left, top, area.Width + 1, rowHeight);
             // The 14 px expand box is centred in the indent column and in the row. For example, an
             // indent of 20 gives a 3 px left inset plus the level.
             System.Drawing.Rectangle expandBounds = new Rectangle(left + (timeLine.GroupIndent - 14) / 2 + level, top + (rowHeight - 14) / 2, 14, 14);
-            row.a(rowBounds);
+            row.SetBounds(rowBounds);
             row.GroupRowRectangle = expandBounds;
             TimeLineFormatStyle style = groupStyle;
             if (!group.FormatStyle.HasResourceValues())
@@ -1763,7 +1763,7 @@ namespace Janus.Windows.TimeLine
             }
             if (PrintExpandBox)
             {
-                PaintExpandBox(g, expandBounds, style, row.c(), false);
+                PaintExpandBox(g, expandBounds, style, row.Expanded, false);
             }
             style.ResetCache();
         }

@@ -32,6 +32,11 @@ namespace Janus.Windows.TimeLine.Internal
         /// Starts at -1 and is set only by the group-index constructor; node-based rows keep -1.
         /// </summary>
         private int groupIndex = -1;
+        private Rectangle bounds = Rectangle.Empty;
+        private bool isSelected = false;
+        private bool rowIsHot = false;
+        private bool pressed = false;
+        private int rowCount = 0;
 
     /// <summary>
     /// Constructor
@@ -260,5 +265,87 @@ public RowInfo(RowType type, RowNode node, RowInfo parentRow)
             }
 
         }
-    }
+    
+    /// <summary>
+    /// The row's painted area; empty while the row lies outside the view.
+    /// </summary>
+        public Rectangle Bounds
+        {
+            get
+            {
+                return bounds;
+            }
+            set
+            {
+                bounds = value;
+            }
+        }
+
+        internal void SetBounds(Rectangle value)
+        {
+            bounds = value;
+        }
+
+    /// <summary>
+    /// True when the row's node is expanded.
+    /// </summary>
+        public bool Expanded
+        {
+            get
+            {
+                return node != null && node.Expanded;
+            }
+        }
+
+        public bool IsSelected
+        {
+            get
+            {
+                return isSelected;
+            }
+            set
+            {
+                isSelected = value;
+            }
+        }
+
+        public bool RowIsHot
+        {
+            get
+            {
+                return rowIsHot;
+            }
+            set
+            {
+                rowIsHot = value;
+            }
+        }
+
+        public bool Pressed
+        {
+            get
+            {
+                return pressed;
+            }
+            set
+            {
+                pressed = value;
+            }
+        }
+
+    /// <summary>
+    /// Number of record rows (lanes) laid out under this row.
+    /// </summary>
+        public int RowCount
+        {
+            get
+            {
+                return rowCount;
+            }
+            set
+            {
+                rowCount = value;
+            }
+        }
+}
 }
