@@ -146,7 +146,7 @@ namespace SqlServerStub
                     }
             }
             if (r.Count == 0) r = null;
-            else if (r.Any(c => c.Type == ""))
+            else if (schema != "temp" && r.Any(c => c.Type == ""))
                 using (var cmd = conn.CreateCommand())
                 {
                     // a view's expression columns: the types its CREATE VIEW worked out
