@@ -251,11 +251,11 @@ namespace Janus.Windows.Schedule
 				Bitmap b = null;
 				if(dayTime)	
 				{
-					b = new Bitmap(typeof(Schedule),"AmPm.ico");
+					b = ScheduleResources.Bitmap(typeof(Schedule),"AmPm.ico");
 				}				
 				else
 				{
-					b = new Bitmap(typeof(Schedule),"95ico156.ico");
+					b = ScheduleResources.Bitmap(typeof(Schedule),"95ico156.ico");
 				}
 				
 				b.MakeTransparent(Color.Magenta);
@@ -1670,7 +1670,7 @@ namespace Janus.Windows.Schedule
 					if (Bounds.Width > 120)
 						balloon.a(new Size(Bounds.Width, 0));
 
-					balloon.a(schedule.a((ScheduleFormatStyle)null)); //-->will use default title.
+					balloon.a((Font)null); // default title font
 
 					//Set no title.
 					balloon.b(0);

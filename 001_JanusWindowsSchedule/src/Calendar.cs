@@ -1786,9 +1786,9 @@ namespace Janus.Windows.Schedule
 			{
 				Bitmap bmpArrow = null;
 				if (mult == -1)
-				    bmpArrow = new Bitmap(typeof(Calendar), "LeftArrow.bmp");
+				    bmpArrow = ScheduleResources.Bitmap(typeof(Calendar), "LeftArrow.bmp");
 				else
-				    bmpArrow = new Bitmap(typeof(Calendar), "RightArrow.bmp");
+				    bmpArrow = ScheduleResources.Bitmap(typeof(Calendar), "RightArrow.bmp");
 				if (bmpArrow != null)
 				{
                     bmpArrow.MakeTransparent(Color.Magenta);

@@ -512,14 +512,14 @@ namespace Janus.Windows.Schedule
     public class AppointmentDragEventArgs : EventArgs
     {
         private ScheduleAppointment _appointment;
-        private AppointmentDragType _dragType;
+        private Janus.Windows.Schedule.DragType _dragType;
         private bool _cancel = false;
 
         /// <summary>
         /// The drag type tells which part of the appointment is moved, so handlers can allow moving
         /// but refuse resizing or the reverse.
         /// </summary>
-        internal AppointmentDragEventArgs(ScheduleAppointment app,AppointmentDragType dragType)
+        internal AppointmentDragEventArgs(ScheduleAppointment app,Janus.Windows.Schedule.DragType dragType)
         {
             _appointment = app;
             _dragType = dragType;
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Gets a value determining which part of schedule appointment being dragged drop.
         /// </summary>
-        public AppointmentDragType DragType
+        public Janus.Windows.Schedule.DragType DragType
         {
             get
             {

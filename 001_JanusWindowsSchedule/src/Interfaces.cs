@@ -69,6 +69,9 @@ namespace Janus.Windows.Schedule
 		bool CommitChanges();
 		void Unload();
 		event EventHandler SelectTab;
+		// Every implementation is a UserControl; the designer docks and disposes them.
+		System.Windows.Forms.DockStyle Dock { get; set; }
+		void Dispose();
 	}
 
 	// The roles the Schedule names in its declarations; nothing calls through them.

@@ -88,7 +88,7 @@ namespace Janus.Windows.Schedule
         {
             try
             {
-                Bitmap bitmap = new Bitmap(typeof(Schedule), resourceName);
+                Bitmap bitmap = ScheduleResources.Bitmap(typeof(Schedule), resourceName);
                 bitmap.MakeTransparent(Color.Magenta);
                 return bitmap;
             }

@@ -1150,8 +1150,8 @@ namespace Janus.Windows.Schedule
 			// pixels become transparent.
 			if (ags == null)
 			{
-				Bitmap nf1 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
-				Bitmap nf2 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
+				Bitmap nf1 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
+				Bitmap nf2 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
 
 				if (nf1 != null)
 					nf1.MakeTransparent(System.Drawing.Color.Magenta);
@@ -1193,8 +1193,8 @@ namespace Janus.Windows.Schedule
 			
 			if (ags == null)
 			{
-				Bitmap nf1 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
-				Bitmap nf2 = new Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
+				Bitmap nf1 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
+				Bitmap nf2 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
 
 				if (nf1 != null)
 					nf1.MakeTransparent(System.Drawing.Color.Magenta);

@@ -290,10 +290,10 @@ namespace Janus.Windows.Schedule
                     // made transparent in both bitmaps before building it.
                     if (this.imgMatrix == null)
                     {
-                        Bitmap img = new Bitmap(typeof(Schedule),
+                        Bitmap img = ScheduleResources.Bitmap(typeof(Schedule),
                         "Janus.Windows.Schedule.Build.Form1.bmp");
 
-                        Bitmap imgMask = new Bitmap(typeof(Schedule),
+                        Bitmap imgMask = ScheduleResources.Bitmap(typeof(Schedule),
                             "Janus.Windows.Schedule.Build.Form1Mask.bmp");
                         if (img != null)
                             img.MakeTransparent(Color.Magenta);
@@ -325,10 +325,10 @@ namespace Janus.Windows.Schedule
 			{
                 if (this.imgMatrix == null)
                 {
-                    Bitmap img = new Bitmap(typeof(Schedule),
+                    Bitmap img = ScheduleResources.Bitmap(typeof(Schedule),
                     "Janus.Windows.Schedule.Build.Form1.bmp");
 
-                    Bitmap imgMask = new Bitmap(typeof(Schedule),
+                    Bitmap imgMask = ScheduleResources.Bitmap(typeof(Schedule),
                         "Janus.Windows.Schedule.Build.Form1Mask.bmp");
                     if (img != null)
                         img.MakeTransparent(Color.Magenta);
@@ -1158,10 +1158,10 @@ namespace Janus.Windows.Schedule
 			// check, so the themed pen below has a matrix to use.
 			if (this.AllowVisualStyles && this.imgMatrix == null)
 			{
-				Bitmap img = new Bitmap(typeof(Schedule),
+				Bitmap img = ScheduleResources.Bitmap(typeof(Schedule),
 					"Janus.Windows.Schedule.Build.Form1.bmp");
 
-				Bitmap imgMask = new Bitmap(typeof(Schedule),
+				Bitmap imgMask = ScheduleResources.Bitmap(typeof(Schedule),
 					"Janus.Windows.Schedule.Build.Form1Mask.bmp");
 				if (img != null)
 					img.MakeTransparent(Color.Magenta);

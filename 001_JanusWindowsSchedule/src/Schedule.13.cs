@@ -712,8 +712,8 @@ namespace Janus.Windows.Schedule
             {
                 if (uiEffects == null)
                 {
-                    Bitmap resizePattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
-                    Bitmap glowPattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
+                    Bitmap resizePattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
+                    Bitmap glowPattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
                     if (resizePattern != null)
                         resizePattern.MakeTransparent(Color.Magenta);
 
@@ -805,8 +805,8 @@ namespace Janus.Windows.Schedule
 				this.AllowVisualStyles = true;
 				if (this.uiEffects == null)
 				{
-					Bitmap resizePattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
-					Bitmap glowPattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
+					Bitmap resizePattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
+					Bitmap glowPattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
 					if (resizePattern != null)
 						resizePattern.MakeTransparent(Color.Magenta);
 
@@ -825,8 +825,8 @@ namespace Janus.Windows.Schedule
 
 			if (uiEffectsRequested && this.uiEffects == null)
 			{
-				Bitmap resizePattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
-				Bitmap glowPattern = new Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
+				Bitmap resizePattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw.gif");
+				Bitmap glowPattern = ScheduleResources.Bitmap(typeof(Schedule), "62-handle-diagonal-nw-win2000.gif");
 				if (resizePattern != null)
 					resizePattern.MakeTransparent(Color.Magenta);
 

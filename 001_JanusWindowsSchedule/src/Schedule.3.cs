@@ -976,7 +976,7 @@ namespace Janus.Windows.Schedule
 
                 if(firstColumn > 0)
                 {
-                    TimeSlotElement element = null;
+                    DayColumn element = null;
                     if(IsResourceAware && owner!=null)
                         element = GetOwnerAppointmentElement(date, owner);                        
                     else

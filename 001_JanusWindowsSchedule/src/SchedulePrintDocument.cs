@@ -1389,7 +1389,7 @@ namespace Janus.Windows.Schedule
 				r = new Rectangle(tPos, top, eachWidth, this.rowHeight);
 				DrawStringRect(g, r, hap.GetText());
 				tPos += eachWidth;
-				if(!schedule.GroupsByOwner() && (schedule.HeaderAppearance != HeaderAppearance.Normal) && (count != dayCount))
+				if(!schedule.GroupsByOwner() && (schedule.HeaderAppearance != Appearance.Normal) && (count != dayCount))
 					g.DrawLine(Pens.Black, r.Right, r.Bottom + 1, r.Right, this.timeNavigatorTop - 2);
 
 				count ++;
@@ -1410,7 +1410,7 @@ namespace Janus.Windows.Schedule
 					r = new Rectangle(tPos, top, eachWidth, rowHeight);
 					DrawStringRect(g, r, hap.GetText());
 					tPos += eachWidth;
-					if((schedule.HeaderAppearance != HeaderAppearance.Normal) && (count != dayCount))
+					if((schedule.HeaderAppearance != Appearance.Normal) && (count != dayCount))
 						g.DrawLine(Pens.Black, r.Right, r.Bottom + 1, r.Right, this.timeNavigatorTop - 2);
 					count ++;
 				}
@@ -2464,9 +2464,9 @@ namespace Janus.Windows.Schedule
 				pen = Pens.Black;
 				Bitmap clockImage = null;
 				if(afternoon)
-					clockImage = new Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓗᓒᓐᓑᓝᒗᓋᓖᓙ"));
+					clockImage = ScheduleResources.Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓗᓒᓐᓑᓝᒗᓋᓖᓙ"));
 				else
-					clockImage = new Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓍᓊᓢᒗᓋᓖᓙ"));
+					clockImage = ScheduleResources.Bitmap(typeof(Schedule), global::b.a("ᓌᓕᓘᓌᓔᓍᓊᓢᒗᓋᓖᓙ"));
 				clockImage.MakeTransparent(Color.Magenta);
 				if(bounds.Right > clockRect.Right && bounds.Left <= clockRect.Left)
 					g.DrawImageUnscaled(clockImage, (int)clockRect.X, (int)clockRect.Y);

@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
 	/// Defines Schedule buttons style when a VisualStyle is not used.
 	/// </summary>
 	[TypeConverter(typeof(ExpandableObjectConverter))]
-	public class ScrollBarStyle : IJanusXmlLayoutsSupport
+	public partial class ScrollBarStyle : IJanusXmlLayoutsSupport
 	{
 		private Appearance buttonAppearance = Appearance.Light3D;
 		private Color controlColor = SystemColors.Control;

@@ -13,7 +13,7 @@ namespace Janus.Windows.Schedule
 	/// the visible bars.
 	/// </summary>
 	[ToolboxItem(false), EditorBrowsable(EditorBrowsableState.Never)]	
-	public class ScrollableBase : Control
+	public partial class ScrollableBase : Control
 	{					
 		
 		private JNSAT _horizontalScroll;
