@@ -193,9 +193,10 @@ namespace Janus.Windows.Common.Layouts
 			{
 				foreach (PropertyValue p in _Properties)
 				{
-					// Property names are matched case-insensitively; the first match wins when
-					// names repeat.
-					if (String.Compare(p.Name, propertyName, true, System.Globalization.CultureInfo.InvariantCulture) == 0)
+					// Property names are matched case-insensitively, character by character (a
+					// culture comparison takes hidden names, whose characters carry no weight in
+					// it under Mono, all for equal); the first match wins when names repeat.
+					if (String.Compare(p.Name, propertyName, StringComparison.OrdinalIgnoreCase) == 0)
 					{
 						return p;
 					}
