@@ -236,7 +236,7 @@ namespace Janus.Windows.TimeLine
 			// focused style selectedFormatStyle is used when the control has focus or when HideSelection is Never.
 			if (currentItem.Selected == true)
 			{
-				if ((ContainsFocus == false) && (hideSelection != HideSelection.Never))
+				if ((ContainsFocus == false) && (hideSelection != HideSelection.Highlight))
 				{
 					if (hideSelection == HideSelection.HighlightInactive)
 					{
@@ -886,8 +886,8 @@ namespace Janus.Windows.TimeLine
 			int index,
 			RowInfo parentrow)
 		{
-			// A Grid row is treated as having no parent.
-			if (parentrow != null && parentrow.RowType == RowType.Grid)
+			// The source (root) row is treated as having no parent.
+			if (parentrow != null && parentrow.RowType == RowType.SourceRow)
 			{
 				parentrow = null;
 			}
@@ -1199,7 +1199,7 @@ namespace Janus.Windows.TimeLine
 
 			if (currentRow.IsSelected)
 			{
-				if ((ContainsFocus == false) && (hideSelection != HideSelection.Never))
+				if ((ContainsFocus == false) && (hideSelection != HideSelection.Highlight))
 				{
 					if (hideSelection == HideSelection.HighlightInactive)
 					{

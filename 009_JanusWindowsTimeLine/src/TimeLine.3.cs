@@ -291,12 +291,12 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊ"), this.alphaLevel);
             if (this.alphaMode != AlphaMode.Opaque)
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.alphaMode);
-            if (this.backColorAlphaMode != AlphaMode.Mask)
+            if (this.backColorAlphaMode != AlphaMode.Empty)
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.backColorAlphaMode);
             // blend is widened to double and written only when it is nonzero.
             if ((double) this.blend != 0.0)
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), this.blend);
-            if (this.foreColorAlphaMode != AlphaMode.Mask)
+            if (this.foreColorAlphaMode != AlphaMode.Empty)
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒯᓘᓛᓎᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), this.foreColorAlphaMode);
             if (this.itemImageIndex != -1)
                 writer.AddValue(global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᓜᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"), this.itemImageIndex);
@@ -306,7 +306,7 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒱᓎᓊᓍᓎᓛᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"), this.appearance);
             if (this.itemsLineStyle != Janus.Windows.TimeLine.ItemsLineStyle.None)
                 writer.AddValue(global::b.a("ᒲᓝᓎᓖᓜᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.itemsLineStyle);
-            if (this.gridLineStyle != Janus.Windows.TimeLine.GridLineStyle.None)
+            if (this.gridLineStyle != Janus.Windows.TimeLine.GridLineStyle.SmallDots)
                 writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), this.gridLineStyle);
             if (this.gridLines != Janus.Windows.TimeLine.GridLines.None)
                 writer.AddValue(global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᓜ"), this.gridLines);

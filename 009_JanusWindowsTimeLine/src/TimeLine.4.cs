@@ -377,19 +377,19 @@ namespace Janus.Windows.TimeLine
                     (currentLayout.GetPersistenceMode() & PersistenceMode.Fields) == 0)
                     return true;
             }
-            if (this.logicalItems.Count > 0)
+            if (this.layoutItems.Count > 0)
             {
                 if (currentLayout == null ||
                     (currentLayout.GetPersistenceMode() & PersistenceMode.Items) == 0)
                     return true;
             }
-            if (this.groupTotalsSchema.Count > 0)
+            if (this.groupHeaderTotals.Count > 0)
             {
                 if (currentLayout == null ||
                     (currentLayout.GetPersistenceMode() & PersistenceMode.GroupHeaderTotals) == 0)
                     return true;
             }
-            if (this.DesignTimeFilters.Count > 0)
+            if (this.storedFilters.Count > 0)
             {
                 if (currentLayout == null ||
                     (currentLayout.GetPersistenceMode() & PersistenceMode.StoredFilters) == 0)

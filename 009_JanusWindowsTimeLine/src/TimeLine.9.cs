@@ -320,7 +320,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="y">The target y-coordinate, in scroll client coordinates.</param>
 		public TimeLineItem GetItemAt(int x, int y)
 		{
-			if (this.m_items == null)
+			if (this.paintedItems == null)
 				return null;
 			// Points left of the time area, or on any tier header, never hit an item.
 			if (x<this.GetOffsetLeft(ClientRectangle.Left))
@@ -332,10 +332,10 @@ namespace Janus.Windows.TimeLine
 			if (TopTier.Bounds.Contains(x,y))
 				return null;
 
-			// Scans from the end, so with overlapping rectangles the item later in m_items wins.
-			for (int i=this.m_items.Count-1; i>=0; i--)
+			// Scans from the end, so with overlapping rectangles the item later in paintedItems wins.
+			for (int i=this.paintedItems.Count-1; i>=0; i--)
 			{
-				TimeLineItem item = (TimeLineItem)this.m_items[i];
+				TimeLineItem item = (TimeLineItem)this.paintedItems[i];
 				if (item.proposedLayoutRectangle.Contains(x, y))
 					return item;
 			}

@@ -49,6 +49,7 @@ namespace Janus.Windows.TimeLine
         private object dataSource;
         internal bool dataBinding;
         private TimeLineLayout currentLayout;
+        private TimeLineLayout previousLayout;
         private TimeLineLayout defaultLayout;
         private TimeLineLayoutCollection layouts;
         private bool serializeFullLayout;

@@ -571,7 +571,7 @@ namespace Janus.Windows.TimeLine
             // Replaces the header and footer tokens with the current time, page number, page
             // count, date and user name. The time uses the control's time format.
             string result = text;
-            if (timeLine.TimeFormat == TimeFormat.Regular)
+            if (timeLine.TimeFormat == TimeFormat.TwelveHours)
             {
                 result = result.Replace(global::b.a("ᓄᒽᓒᓖᓎᒉᒹᓛᓒᓗᓝᓎᓍᓆ"), System.DateTime.Now.ToShortTimeString());
             }
