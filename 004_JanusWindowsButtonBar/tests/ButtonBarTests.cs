@@ -1,0 +1,118 @@
+using System;
+using System.Drawing;
+using System.IO;
+using System.Windows.Forms;
+using Janus.Windows.ButtonBar;
+using Xunit;
+
+namespace Janus.Windows.ButtonBar.Tests
+{
+    public class ButtonBarTests : IDisposable
+    {
+        // A bar whose mouse handlers the tests can drive, the way a click reaches it.
+        class Bar : ButtonBar
+        {
+            public void Click(Point p)
+            {
+                OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0));
+                OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0));
+            }
+        }
+
+        readonly Form form = new Form();
+        readonly Bar bar = new Bar();
+        readonly ButtonBarGroup contacts = new ButtonBarGroup("Contacts");
+        readonly ButtonBarGroup deals = new ButtonBarGroup("Deals");
+
+        public ButtonBarTests()
+        {
+            contacts.Items.Add(new ButtonBarItem("New contact"));
+            contacts.Items.Add(new ButtonBarItem("Find a contact"));
+            deals.Items.Add(new ButtonBarItem("Open deals"));
+            bar.Groups.Add(contacts);
+            bar.Groups.Add(deals);
+            bar.SetBounds(0, 0, 200, 300);
+            form.ClientSize = new Size(200, 300);
+            form.Controls.Add(bar);
+            form.Show();
+            Paint();
+        }
+
+        public void Dispose()
+        {
+            form.Dispose();
+        }
+
+        // The groups and the selected group's items are laid out when the bar paints.
+        void Paint()
+        {
+            bar.Refresh();
+            Application.DoEvents();
+        }
+
+        static Point Center(Rectangle r)
+        {
+            return new Point(r.Left + r.Width / 2, r.Top + r.Height / 2);
+        }
+
+        [Fact]
+        public void GroupsAndItemsAreAddedAndLaidOutInOrder()
+        {
+            Assert.Equal(new[] { 0, 1 }, new[] { contacts.Index, deals.Index });
+            Assert.Same(contacts, contacts.Items[1].Group);
+            Assert.Same(bar, contacts.Items[1].ButtonBar);
+            Assert.Same(contacts, bar.SelectedGroup);
+            Rectangle first = contacts.Items[0].Bounds, second = contacts.Items[1].Bounds;
+            Assert.False(first.IsEmpty);
+            Assert.True(contacts.Bounds.Bottom <= first.Top && first.Bottom <= second.Top);
+            Assert.True(second.Bottom <= deals.Bounds.Top);
+            Assert.Same(contacts.Items[1], bar.GetItemFromPoint(Center(second)));
+            Assert.Same(deals, bar.GetGroupFromPoint(Center(deals.Bounds)));
+        }
+
+        [Fact]
+        public void ClickingAnItemSelectsItAndRaisesItemClick()
+        {
+            ButtonBarItem clicked = null;
+            bar.ItemClick += (s, e) => clicked = e.Item;
+            bar.Click(Center(contacts.Items[1].Bounds));
+            Assert.Same(contacts.Items[1], clicked);
+            Assert.Same(contacts.Items[1], bar.SelectedItem);
+            Assert.True(contacts.Items[1].Selected);
+        }
+
+        [Fact]
+        public void ClickingAGroupHeaderSelectsThatGroupAndShowsItsItems()
+        {
+            int selected = 0;
+            bar.GroupSelected += (s, e) => selected++;
+            bar.Click(Center(deals.Bounds));
+            Paint();
+            Assert.Same(deals, bar.SelectedGroup);
+            Assert.Equal(1, selected);
+            Assert.True(deals.Selected && !contacts.Selected);
+            Assert.False(deals.Items[0].Bounds.IsEmpty);
+            Assert.Same(deals.Items[0], bar.GetItemFromPoint(Center(deals.Items[0].Bounds)));
+        }
+
+        [Fact]
+        public void ASavedLayoutLoadsTheGroupsItemsAndSettingsIntoAnotherBar()
+        {
+            bar.BorderStyle = Janus.Windows.ButtonBar.BorderStyle.Flat;
+            bar.HeaderGroupVisible = false;
+            MemoryStream stream = new MemoryStream();
+            bar.SaveLayoutFile(stream);
+
+            ButtonBar other = new ButtonBar();
+            stream.Position = 0;
+            other.LoadLayoutFile(stream);
+
+            Assert.Equal(Janus.Windows.ButtonBar.BorderStyle.Flat, other.BorderStyle);
+            Assert.False(other.HeaderGroupVisible);
+            Assert.Equal(2, other.Groups.Count);
+            Assert.Equal("Deals", other.Groups[1].Text);
+            Assert.Equal(new[] { "New contact", "Find a contact" }, new[] { other.Groups[0].Items[0].Text, other.Groups[0].Items[1].Text });
+            Assert.Same(other.Groups[0], other.Groups[0].Items[1].Group);
+        }
+    }
+}
