@@ -300,6 +300,11 @@ namespace Janus.Windows.Schedule
       }
     }
 
+    // The list loses mouse capture before it is closed from outside (Schedule's timer).
+    internal void b() { this.Capture = false; }
+
+    internal void CloseList() { this.UnDrop(true); }
+
     protected internal virtual void UnDrop(bool cancel)
     {
       // The hiding flag and isDropped make this re-entry safe: closing the form can call UnDrop
@@ -473,7 +478,7 @@ namespace Janus.Windows.Schedule
       foreBrush = null;
       back.Dispose();
       back = null;
-      this.a(e.Graphics, this.schedule.aB());
+      ControlPaint.DrawBorder(e.Graphics, this.ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid);
       this.formatStyle.DisposeResources();
     }
 

@@ -860,8 +860,8 @@ namespace Janus.Windows.Schedule
 					{
 						// Index of the last visible row. With DayEndHour 18 and a scale value of 2
 						// this is 18 * 2 - 1 = 35.
-						int hourEnd = DayEndHour * ((int) timeScale) - 1;
-						areaBottom = dayLayouts.GetColumn(0).GetLayout().GetHourLayout(hourEnd).Bounds.Bottom;
+						int hourEnd = DayEndHour * (60 / Math.Max(1, minuteInterval)) - 1;
+						areaBottom = ClientRectangle.Top + headerHeight + (hourEnd + 1 - firstVisibleRow) * rowHeight;
 
 						Rectangle r;
 						// When the hour rows end above the client bottom, drawing is clipped to

@@ -984,9 +984,9 @@ namespace Janus.Windows.Schedule
 
                     // The control scrolls horizontally only when the element lies outside the agx
                     // columns starting at acq.
-                    if(element != null && (element.Index < firstColumn || element.Index > firstColumn + firstColumn - 1))
+                    if(element != null && (element.GetIndex() < firstColumn || element.GetIndex() > firstColumn + firstColumn - 1))
                     {                        
-                        horizontalScroll.Value = element.Index;
+                        horizontalScroll.Value = element.GetIndex();
                     }
                     
                 }
