@@ -82,6 +82,7 @@ Public Class Enums
 	End Enum
 
 	Public Enum eABookClassTypes
+		eNone = 0
 		eBuyer = 1
 		eInvestor
 		eLender
@@ -102,6 +103,10 @@ Public Class Enums
 		eSalesperson
 	End Enum
 
+	Public Enum eABookStatus
+		eActive = 1
+	End Enum
+
 	Public Enum eABookEntityTypes
 		eIndividual = 1
 		eCompany
@@ -117,6 +122,7 @@ Public Class Enums
 	''' Values 1 to 4 coincide with the same names in eABookClassTypes.
 	''' </summary>
 	Public Enum eABookProfileTypes
+		eNone = 0
 		eBuyer = 1
 		eInvestor
 		eLender
@@ -214,9 +220,18 @@ Public Class Enums
 		eThroughBroker
 	End Enum
 
+	Public Enum eEmailAddressToUse
+		UseFirstEmailThatExists
+		UseEmail1
+		UseEmail2
+		UseEmail3
+	End Enum
+
 	Public Enum eDocumentTypes
 		eDocument = 1
 		ePhoto
+		eEmail
+		eReport
 	End Enum
 
 	Public Enum eDocumentUseType
@@ -290,6 +305,7 @@ Public Class Enums
 		eLand
 		eMiscelaneous
 		ePackage
+		eUnit
 	End Enum
 
 	Public Enum ePropertyTypes
@@ -380,6 +396,18 @@ Public Class Enums
 		eTodoTable
 		eDocumentTable
 		eAll = 100
+		eNotSpecified = 0
+		eListingsTable = 101
+		eDevelopmentTable
+		eCommercialTable
+		eBuyerLinkTable
+		eListingLeadsTable
+		eContractTable
+		eClosingTable
+		eABookRelatedCriteriaTable
+		eDocTemplatesTable
+		ePropertyCompRentalTable
+		ePropertyCompSaleTable
 	End Enum
 
 	Public Enum eUserDealPropertyRelationships

@@ -28,7 +28,7 @@ Public Class ActionPlan
     ''' The deal type decides which templates are listed and which email and document tables are
     ''' offered.
     ''' </summary>
-    Public Shared Sub OpenForm(Optional ByVal DealType As eDealTypes = eDealTypes.BuyerLink, Optional ByVal teamucs As String = "")
+    Public Shared Sub OpenForm(Optional ByVal DealType As eDealTypes = eDealTypes.eAllDeals, Optional ByVal teamucs As String = "")
         Dim ActionPlanForm As New ActionPlan()
         ActionPlanForm.teamucs = teamucs
         ActionPlanForm.DealType = DealType
@@ -43,14 +43,14 @@ Public Class ActionPlan
         LoadingData = True
 
         Select Case DealType
-            Case eDealTypes.BuyerLink
-                DealTypeTable = eTables.BuyerLink
-            Case eDealTypes.Development
-                DealTypeTable = eTables.Development
-            Case eDealTypes.Listings
-                DealTypeTable = eTables.Listings
-            Case eDealTypes.Commercial
-                DealTypeTable = eTables.Commercial
+            Case eDealTypes.eAllDeals
+                DealTypeTable = eTables.eBuyerLinkTable
+            Case eDealTypes.eFinancingDeal
+                DealTypeTable = eTables.eDevelopmentTable
+            Case eDealTypes.eBrokerageDeal
+                DealTypeTable = eTables.eListingsTable
+            Case eDealTypes.eLeasingDeal
+                DealTypeTable = eTables.eCommercialTable
         End Select
 
         Dim sql As String
@@ -443,8 +443,8 @@ Public Class ActionPlan
             ' Listings, Development and Commercial also see templates for the Leads and
             ' ListingLeads tables. BuyerLink sees only its own table. The result is a comma list
             ' of enum numbers for an IN clause.
-            Case eTables.Listings, eTables.Development, eTables.Commercial
-                GetTableString = GetTableString & "," & CType(eTables.Leads, String) & "," & CType(eTables.ListingLeads, String)
+            Case eTables.eListingsTable, eTables.eDevelopmentTable, eTables.eCommercialTable
+                GetTableString = GetTableString & "," & CType(eTables.eLeadsTable, String) & "," & CType(eTables.eListingLeadsTable, String)
         End Select
 
     End Function

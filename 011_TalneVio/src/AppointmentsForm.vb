@@ -477,7 +477,7 @@ Public Class AppointmentsForm
 
 
                 ' At the Individual level, the record is read back without a user filter.
-                If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.Individual Then
+                If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
                     obj = objBLAppointment.GetAppointment(obj.AppointmentsUC, "")
                 Else
                     obj = objBLAppointment.GetAppointment(obj.AppointmentsUC, PublicVariables.CurrentUserID)
@@ -861,7 +861,7 @@ Public Class AppointmentsForm
     Private Sub cmdRelatedContacts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRelatedContacts.Click
         Try
             ' Above the Individual level, a list that holds restricted entries cannot be edited.
-            If RestrictedContacts And ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.Individual Then
+            If RestrictedContacts And ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
                 MsgBoxes.RestrictedItemsCantEdit()
                 Exit Sub
             End If
@@ -885,7 +885,7 @@ Public Class AppointmentsForm
 
     Private Sub cmdRelatedProperties_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRelatedProperties.Click
         Try
-            If RestrictedProperties And ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.Individual Then
+            If RestrictedProperties And ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
                 MsgBoxes.RestrictedItemsCantEdit()
                 Exit Sub
             End If
@@ -910,7 +910,7 @@ Public Class AppointmentsForm
     Private Sub lvwRelatedContacts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwRelatedContacts.DoubleClick
         Try
             ' Above the Individual level, the contact opens only if the user may view it.
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.Individual Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
                 Dim boLContact As New SRBusinessLogic.SRBLAddressBook
                 If Not boLContact.CanUserViewContact(PublicVariables.IdsForAllContactsLists, CInt(lvwRelatedContacts.SelectedValue), False) Then Return
             End If
@@ -939,7 +939,7 @@ Public Class AppointmentsForm
 
     Private Sub lvwRelatedProperties_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwRelatedProperties.DoubleClick
         Try
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.Individual Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
                 Dim boLProperty As New SRBusinessLogic.SRBLProperty
                 If Not boLProperty.CanUserViewProperty(PublicVariables.UcsForAllPropsDealsLists, CInt(lvwRelatedProperties.SelectedValue)) Then Return
             End If

@@ -31,7 +31,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
     ''' </summary>
     Public Overrides Sub SetupDealTypeView(ByVal dealtypeuc As eABookProfileDealViewTypes)
 
-        If dealtypeuc = eABookProfileDealViewTypes.eABookProfileCommercial Then
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
             If TypeOf Profile Is clsAddressBookSearchProfileBuyerCommercial = False Then
                 Profile = New clsAddressBookSearchProfileBuyerCommercial(Profile)
             End If
@@ -43,7 +43,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
             ' The style-of-home frame is hidden here, so property types are centred in the
             ' 416-wide group: (416 - 184) / 2 = 116.
             framePropertyTypes.Left = 116
-        ElseIf dealtypeuc = eABookProfileDealViewTypes.eABookProfileResidential Then
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
             If TypeOf Profile Is clsAddressBookSearchProfileBuyerResidential = False Then
                 Profile = New clsAddressBookSearchProfileBuyerResidential(Profile)
             End If
@@ -121,7 +121,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY PropertyClassificationUC) TempCount" & _
                             " ON PropertyClassificationUC = TempCount.UC" & _
-                            " WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.eABookProfileCommercial, "<>", "=") & "1" & _
+                            " WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1" & _
                             " ORDER BY 2"
 
 
@@ -378,7 +378,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
         End If
 
         Select Case Me.DealTypeViewUC
-            Case eABookProfileDealViewTypes.eABookProfileCommercial
+            Case eABookProfileDealViewTypes.eCommercial
                 Profile = New clsAddressBookSearchProfileBuyerCommercial
             Case Else
                 Profile = New clsAddressBookSearchProfileBuyerResidential

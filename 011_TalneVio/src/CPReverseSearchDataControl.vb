@@ -43,36 +43,36 @@ Partial Public Class CPReverseSearchDataControl
         ' Only the four commercial classes count as commercial, so Nothing or any other profile
         ' falls to residential.
         If TypeOf profile Is ZallaLix.clsAddressBookSearchProfileBuyerCommercial Or TypeOf profile Is ZallaLix.clsAddressBookSearchProfileInvestorCommercial Or TypeOf profile Is ZallaLix.clsAddressBookSearchProfileLenderCommercial Or TypeOf profile Is ZallaLix.clsAddressBookSearchProfileTenantCommercial Then
-            dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+            dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
         Else
-            dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Residential
+            dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eResidential
         End If
 
         ' A typ outside these four roles leaves the result as Nothing.
         Select Case typ
-            Case FenriLio.Enums.eABookProfileTypes.Buyer
+            Case FenriLio.Enums.eABookProfileTypes.eBuyer
                 ' dealtype is always one of the two values set above, so one branch always runs.
-                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Commercial Then
+                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileBuyerCommercial
-                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Residential Then
+                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eResidential Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileBuyerResidential
                 End If
-            Case FenriLio.Enums.eABookProfileTypes.Investor
-                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Commercial Then
+            Case FenriLio.Enums.eABookProfileTypes.eInvestor
+                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileInvestorCommercial
-                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Residential Then
+                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eResidential Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileInvestorResidential
                 End If
-            Case FenriLio.Enums.eABookProfileTypes.Lender
-                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Commercial Then
+            Case FenriLio.Enums.eABookProfileTypes.eLender
+                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileLenderCommercial
-                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Residential Then
+                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eResidential Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileLenderResidential
                 End If
-            Case FenriLio.Enums.eABookProfileTypes.Tenant
-                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Commercial Then
+            Case FenriLio.Enums.eABookProfileTypes.eTenant
+                If dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileTenantCommercial
-                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.Residential Then
+                ElseIf dealtype = FenriLio.Enums.eABookProfileDealViewTypes.eResidential Then
                     ConvertSearchProfile = New ZallaLix.clsAddressBookSearchProfileTenantResidential
                 End If
         End Select

@@ -48,7 +48,7 @@ Public Class CPReverseSearchInvestorDataControl
     ''' other view value changes no visibility, but it is still stored in DealTypeViewUC.
     ''' </summary>
     Public Overrides Sub SetupDealTypeView(ByVal dealtypeuc As FenriLio.Enums.eABookProfileDealViewTypes)
-        If dealtypeuc = FenriLio.Enums.eABookProfileDealViewTypes.Commercial Then
+        If dealtypeuc = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial Then
             If Not TypeOf Profile Is clsAddressBookSearchProfileInvestorCommercial Then
                 Profile = New clsAddressBookSearchProfileInvestorCommercial(Profile)
             End If
@@ -60,7 +60,7 @@ Public Class CPReverseSearchInvestorDataControl
             ' 416-wide group: 116 + 92 = 208 = 416 / 2. At 16 it sits beside frameStyleofHome at
             ' 216.
             framePropertyTypes.Left = 116
-        ElseIf dealtypeuc = FenriLio.Enums.eABookProfileDealViewTypes.Residential Then
+        ElseIf dealtypeuc = FenriLio.Enums.eABookProfileDealViewTypes.eResidential Then
             If Not TypeOf Profile Is clsAddressBookSearchProfileInvestorResidential Then
                 Profile = New clsAddressBookSearchProfileInvestorResidential(Profile)
             End If
@@ -144,7 +144,7 @@ Public Class CPReverseSearchInvestorDataControl
                         "WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & 2 & _
                             " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ") " & _
                         "GROUP BY PropertyClassificationUC) TempCount ON PropertyClassificationUC = TempCount.UC " & _
-                "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = FenriLio.Enums.eABookProfileDealViewTypes.Commercial, "<>", "=") & "1 " & _
+                "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = FenriLio.Enums.eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 " & _
                 "ORDER BY 2"
 
 
@@ -404,7 +404,7 @@ Public Class CPReverseSearchInvestorDataControl
         End If
 
         Select Case DealTypeViewUC
-            Case FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+            Case FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
                 Profile = New clsAddressBookSearchProfileInvestorCommercial
             Case Else
                 Profile = New clsAddressBookSearchProfileInvestorResidential

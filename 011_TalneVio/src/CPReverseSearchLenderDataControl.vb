@@ -29,7 +29,7 @@ Partial Public Class CPReverseSearchLenderDataControl
             ' Profile is replaced only when it is not already of the matching class. The new
             ' profile is built from the old one, so an existing commercial or residential profile
             ' is kept as it is.
-            Case eABookProfileDealViewTypes.Commercial
+            Case eABookProfileDealViewTypes.eCommercial
                 If Not TypeOf (Profile) Is clsAddressBookSearchProfileLenderCommercial Then
                     Profile = New clsAddressBookSearchProfileLenderCommercial(Profile)
                 End If
@@ -38,7 +38,7 @@ Partial Public Class CPReverseSearchLenderDataControl
                 gbConforming.Visible = False
                 gbNonConforming.Visible = False
 
-            Case eABookProfileDealViewTypes.Residential
+            Case eABookProfileDealViewTypes.eResidential
                 If Not TypeOf (Profile) Is clsAddressBookSearchProfileLenderResidential Then
                     Profile = New clsAddressBookSearchProfileLenderResidential(Profile)
                 End If
@@ -77,7 +77,7 @@ Partial Public Class CPReverseSearchLenderDataControl
               "WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND " & _
               "ABookProfileClassTypeUC_FK = 3 AND ABookProfileDealViewTypeUC_FK = " & CInt(DealTypeViewUC) & ") " & _
               "GROUP BY PropertyClassificationUC) TempCount ON PropertyClassificationUC = TempCount.UC " & _
-              "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.Commercial, "<>", "=") & "1 ORDER BY 2"
+              "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 ORDER BY 2"
 
         ' Get table with choices and selections
         Dim SelectionTable As DataTable = Global.TalneVio.Global.Functions.Data.GetDataTable(sql, False)
@@ -392,7 +392,7 @@ Partial Public Class CPReverseSearchLenderDataControl
 
 
         Select Case DealTypeViewUC
-            Case eABookProfileDealViewTypes.Commercial
+            Case eABookProfileDealViewTypes.eCommercial
                 Profile = New clsAddressBookSearchProfileLenderCommercial()
 
             ' Every view other than Commercial, including an unset one, gets a residential

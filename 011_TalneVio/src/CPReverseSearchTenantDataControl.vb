@@ -23,7 +23,7 @@ Partial Public Class CPReverseSearchTenantDataControl
         ' Switches between the commercial and residential panels. When the view changes, the
         ' current profile is rebuilt as the matching subclass from the old one. The typed casts in
         ' FillAndGetProfileSearchObject and FillProfileSearch depend on that type.
-        If dealtypeuc = eABookProfileDealViewTypes.Commercial Then
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
             'Make sure the profile is the right type
             If Not TypeOf Profile Is clsAddressBookSearchProfileTenantCommercial Then
                 Profile = New clsAddressBookSearchProfileTenantCommercial(Profile)
@@ -38,7 +38,7 @@ Partial Public Class CPReverseSearchTenantDataControl
             ' With industries shown, property types sit at the left. With industries hidden, 116
             ' centres the 184-wide frame in the 416-wide group: (416 - 184) / 2 = 116.
             framePropertyTypes.Left = 16
-        ElseIf dealtypeuc = eABookProfileDealViewTypes.Residential Then
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
             If Not TypeOf Profile Is clsAddressBookSearchProfileTenantResidential Then
                 Profile = New clsAddressBookSearchProfileTenantResidential(Profile)
             End If
@@ -68,7 +68,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                             " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                             " GROUP BY PropertyClassificationUC) TempCount" & _
                            " ON PropertyClassificationUC = TempCount.UC" & _
-                           " WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.Commercial, "<>", "=") & "1" & _
+                           " WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1" & _
                            " ORDER BY 2"
         Dim dt As DataTable = [Global].Functions.Data.GetDataTable(strSql, False)
         ' The chooser works on a copy. The grid is only rebound to it afterwards, at the end of
@@ -302,7 +302,7 @@ Partial Public Class CPReverseSearchTenantDataControl
             Profile = Nothing
         End If
         Select Case DealTypeViewUC
-            Case eABookProfileDealViewTypes.Commercial
+            Case eABookProfileDealViewTypes.eCommercial
                 Profile = New clsAddressBookSearchProfileTenantCommercial
             Case Else
                 Profile = New clsAddressBookSearchProfileTenantResidential

@@ -80,13 +80,13 @@ Public Class CommissionControl
         ' A record code of zero or less marks an unsaved bid, lease or quote, so the breakdown
         ' form never opens for it. Any other table type returns without a message.
         If CommissionRecordUC <= 0 Then
-            If CommissionTableUC = FenriLio.Enums.eTables.Bid Then
+            If CommissionTableUC = FenriLio.Enums.eTables.eBidTable Then
                 MsgBox("You must save the bid before you can enter commission information.")
                 Exit Sub
-            ElseIf CommissionTableUC = FenriLio.Enums.eTables.Lease Then
+            ElseIf CommissionTableUC = FenriLio.Enums.eTables.eLeaseTable Then
                 MsgBox("You must save the lease before you can enter commission information.")
                 Exit Sub
-            ElseIf CommissionTableUC = FenriLio.Enums.eTables.Quote Then
+            ElseIf CommissionTableUC = FenriLio.Enums.eTables.eQuoteTable Then
                 MsgBox("You must save the quote before you can enter commission information.")
                 Exit Sub
             End If

@@ -193,11 +193,11 @@ Public Class CommissionForm
 
     Private Function SetupControls()
         'Setup form header information based upon TableUC
-        If TableUC = FenriLio.Enums.eTables.tblBids Then
+        If TableUC = FenriLio.Enums.eTables.eBidTable Then
             lblBusinessAmount.Text = "Bid Amount"
-        ElseIf TableUC = FenriLio.Enums.eTables.tblQuotes Then
+        ElseIf TableUC = FenriLio.Enums.eTables.eQuoteTable Then
             lblBusinessAmount.Text = "Loan Amount"
-        ElseIf TableUC = FenriLio.Enums.eTables.tblOffers Then
+        ElseIf TableUC = FenriLio.Enums.eTables.eLeaseTable Then
             lblBusinessAmount.Text = "Offer Amount"
             ' Offers show only the dollar fee; the business amount and the fee percent are hidden.
             lblBusinessAmount.Visible = False
@@ -295,7 +295,7 @@ Public Class CommissionForm
                                                     Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, _
                                                     Global.FenriLio.PublicVariables.MyTeams, "Value", "tblAddressBook.ABookFileAs", _
                                                     "Display", "", "", "tblAddressBook.ABookFileAs", False, False, 0, _
-                                                    FenriLio.Enums.eABookClassTypes.SalesPerson, "", "")
+                                                    FenriLio.Enums.eABookClassTypes.eSalesperson, "", "")
         Global.TalneVio.Global.Functions.GridEx.FillGridExValueListWithDataTable(gxInternalSplits, dtForValueList, "Name", True, False)
 
         Me.SetMaskedContactEntries(Me.gxInternalSplits, "Name")
@@ -422,8 +422,8 @@ Public Class CommissionForm
                         Else
                             tempCD.CommissionDetailsContactUC_FK = .Rows(i)("Name")
                         End If
-                        tempCD.CommissionDetailsCommissionBreakDownTypeUC_FK = FenriLio.Enums.eCommissionBreakDownType.ThirdParty
-                        tempCD.CommissionDetailsCommissionPercentTypeUC_FK = FenriLio.Enums.eCommissionPercentType.OfBusiness
+                        tempCD.CommissionDetailsCommissionBreakDownTypeUC_FK = FenriLio.Enums.eCommissionBreakdownTypes.eCobroker
+                        tempCD.CommissionDetailsCommissionPercentTypeUC_FK = FenriLio.Enums.eCommissionPercentTypes.eOffTheTop
                         tempCD.CommissionDetailsFeeAmount = Val(.Rows(i)("$ Amount"))
                         tempCD.CommissionDetailsFeePercent = Val(.Rows(i)("Percent"))
                         tempCD.CommissionDetailsNotes = CStr(.Rows(i)("Notes") & "")
@@ -452,8 +452,8 @@ Public Class CommissionForm
                         Else
                             tempCD.CommissionDetailsContactUC_FK = .Rows(i)("Name")
                         End If
-                        tempCD.CommissionDetailsCommissionBreakDownTypeUC_FK = FenriLio.Enums.eCommissionBreakDownType.Internal
-                        tempCD.CommissionDetailsCommissionPercentTypeUC_FK = FenriLio.Enums.eCommissionPercentType.OfCompanyFees
+                        tempCD.CommissionDetailsCommissionBreakDownTypeUC_FK = FenriLio.Enums.eCommissionBreakdownTypes.eInternalBroker
+                        tempCD.CommissionDetailsCommissionPercentTypeUC_FK = FenriLio.Enums.eCommissionPercentTypes.eAfterThirdParty
                         tempCD.CommissionDetailsFeeAmount = .Rows(i)("$ Amount")
                         tempCD.CommissionDetailsFeePercent = .Rows(i)("Percent")
                         tempCD.CommissionDetailsNotes = CStr(.Rows(i)("Notes") & "")
@@ -1399,10 +1399,10 @@ Public Class CommissionForm
                 ' internal grid's list is filtered to salespeople. Both value lists are rebuilt
                 ' below so the new contact can be picked in either grid.
                 NewContactUC = Global.TalneVio.Global.Functions.Contact.QuickAddContact( _
-                                        ContactName, FenriLio.Enums.eABookClassTypes.SalesPerson, FenriLio.Enums.eABookEntityTypes.Person)
+                                        ContactName, FenriLio.Enums.eABookClassTypes.eSalesperson, FenriLio.Enums.eABookEntityTypes.eIndividual)
             Else
                 NewContactUC = Global.TalneVio.Global.Functions.Contact.QuickAddContact( _
-                                        ContactName, FenriLio.Enums.eABookClassTypes.None, FenriLio.Enums.eABookEntityTypes.Person)
+                                        ContactName, FenriLio.Enums.eABookClassTypes.eNone, FenriLio.Enums.eABookEntityTypes.eIndividual)
             End If
 
             'Populate Data Table
@@ -1424,7 +1424,7 @@ Public Class CommissionForm
                                                     Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, _
                                                     Global.FenriLio.PublicVariables.MyTeams, "Value", "tblAddressBook.ABookFileAs", _
                                                     "Display", "", "", "tblAddressBook.ABookFileAs", False, False, 0, _
-                                                    FenriLio.Enums.eABookClassTypes.SalesPerson, "", "")
+                                                    FenriLio.Enums.eABookClassTypes.eSalesperson, "", "")
             'Refresh the grid
             Global.TalneVio.Global.Functions.GridEx.FillGridExValueListWithDataTable(gxInternalSplits, dt, "Name", True, False)
 
@@ -1479,10 +1479,10 @@ Public Class CommissionForm
                 'Variables which have a one-to-one relationship with gridex
                 If gx.Name = "gxThirdPartySplits" Then
                     tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 1
-                    tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentType.OfBusiness
+                    tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eOffTheTop
                 ElseIf gx.Name = "gxInternalSplits" Then
                     tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 2
-                    tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentType.OfCompanyFees
+                    tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eAfterThirdParty
                 End If
 
                 'If param is sent that is not set at -1, and row matches selected row, use param
@@ -1513,10 +1513,10 @@ Public Class CommissionForm
             tempdetailobj = New ZallaLix.clsCommissionDetails
             If gx.Name = "gxThirdPartySplits" Then
                 tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 1
-                tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentType.OfBusiness
+                tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eOffTheTop
             ElseIf gx.Name = "gxInternalSplits" Then
                 tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 2
-                tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentType.OfCompanyFees
+                tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eAfterThirdParty
             End If
 
             'If param is sent that is not set at -1, use param
@@ -1581,11 +1581,11 @@ Public Class CommissionForm
             Select Case ErrorMessage
                 Case eValidationErrors.eBusinessAmountChanged
                     ' Wording follows the record type in TableUC.
-                    If TableUC = FenriLio.Enums.eTables.tblBids Then
+                    If TableUC = FenriLio.Enums.eTables.eBidTable Then
                         lblWarning.Text = "The bid amount has changed since you have entered this commission.  Press the button if you'd like to update the commission information."
-                    ElseIf TableUC = FenriLio.Enums.eTables.tblOffers Then
+                    ElseIf TableUC = FenriLio.Enums.eTables.eLeaseTable Then
                         lblWarning.Text = "The offer amount has changed since you have entered this commission.  Press the button if you'd like to update the commission information."
-                    ElseIf TableUC = FenriLio.Enums.eTables.tblQuotes Then
+                    ElseIf TableUC = FenriLio.Enums.eTables.eQuoteTable Then
                         lblWarning.Text = "The quote amount has changed since you have entered this commission.  Press the button if you'd like to update the commission information."
                     End If
                     UpdateButtonVisibility = True
@@ -1602,11 +1602,11 @@ Public Class CommissionForm
                     lblWarning.Text = "Commission amounts not fully updated to reflect changes in commission information.  Click here to update."
                     UpdateButtonVisibility = True
                 Case eValidationErrors.eFeeAmountExceedsBusinessAmount
-                    If TableUC = FenriLio.Enums.eTables.tblQuotes Then
+                    If TableUC = FenriLio.Enums.eTables.eQuoteTable Then
                         lblWarning.Text = "Fee amount exceeds total loan amount"
-                    ElseIf TableUC = FenriLio.Enums.eTables.tblBids Then
+                    ElseIf TableUC = FenriLio.Enums.eTables.eBidTable Then
                         lblWarning.Text = "Fee amount exceeds total bid amount"
-                    ElseIf TableUC = FenriLio.Enums.eTables.tblOffers Then
+                    ElseIf TableUC = FenriLio.Enums.eTables.eLeaseTable Then
                         lblWarning.Text = "Fee amount exceeds total business amount"
                     End If
             End Select

@@ -15,7 +15,7 @@ Partial Public Class ContactDataControl
     ''' </summary>
     Public Function ValidateForm() As Boolean
         Select Case GetABookEntityType()
-            Case eABookEntityTypes.Individual
+            Case eABookEntityTypes.eIndividual
                 ' An individual passes with either a full name or company text. Only both being
                 ' empty fails.
                 If txtFullName.Text = "" And cmbCompany.Text = "" Then
@@ -26,7 +26,7 @@ Partial Public Class ContactDataControl
                     Return True
                 End If
 
-            Case eABookEntityTypes.Company
+            Case eABookEntityTypes.eCompany
                 If txtCompanyEntityName.Text = "" Then
                     MsgBoxes.StandardMissingInfo("Please enter a Company Name.")
                     txtCompanyEntityName.Focus()
@@ -34,7 +34,7 @@ Partial Public Class ContactDataControl
                 Else
                     Return True
                 End If
-            Case eABookEntityTypes.Entity
+            Case eABookEntityTypes.eEntity
                 If txtCompanyEntityName.Text = "" Then
                     MsgBoxes.StandardMissingInfo("Please enter an Entity Name.")
                     txtCompanyEntityName.Focus()
@@ -58,16 +58,16 @@ Partial Public Class ContactDataControl
         ' The entity type comes from the runtime class of myContact, not from the screen, so only
         ' the fields belonging to that class are copied.
         If TypeOf myContact Is clsAddressBookIndividual Then
-            EntityType = eABookEntityTypes.Individual
+            EntityType = eABookEntityTypes.eIndividual
         ElseIf TypeOf myContact Is clsAddressBookCompany Then
-            EntityType = eABookEntityTypes.Company
+            EntityType = eABookEntityTypes.eCompany
         ElseIf TypeOf myContact Is clsAddressBookEntity Then
-            EntityType = eABookEntityTypes.Entity
+            EntityType = eABookEntityTypes.eEntity
         End If
 
         Select Case EntityType
 
-            Case eABookEntityTypes.Individual
+            Case eABookEntityTypes.eIndividual
                 IndividualContact = DirectCast(myContact, clsAddressBookIndividual)
                 With IndividualContact
                     .FirstName = txtHoldFirstName.Text
@@ -109,7 +109,7 @@ Partial Public Class ContactDataControl
 
                     myContact = IndividualContact
                 End With
-            Case eABookEntityTypes.Company
+            Case eABookEntityTypes.eCompany
                 CompanyContact = DirectCast(myContact, clsAddressBookCompany)
                 With CompanyContact
 
@@ -125,7 +125,7 @@ Partial Public Class ContactDataControl
 
                 End With
                 myContact = CompanyContact
-            Case eABookEntityTypes.Entity
+            Case eABookEntityTypes.eEntity
                 EntityContact = DirectCast(myContact, clsAddressBookEntity)
                 With EntityContact
 
@@ -285,7 +285,7 @@ Partial Public Class ContactDataControl
             ' not appear.
             sql = "SELECT 1 AS TheType, ABookUniqueCode AS Value, ABookFileAs AS Display FROM tblAddressBook " & _
                   "INNER JOIN tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = tblAddressBook.ABookUniqueCode " & _
-                  "WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK = " & eABookEntityTypes.Company & skipstring & _
+                  "WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK = " & eABookEntityTypes.eCompany & skipstring & _
                   " AND ABRT.TeamUC_FK IN (" & MyTeams & ")" & _
                   " UNION " & _
                   "SELECT 2 AS TheType, -1 AS Value, '<<New Company Contact>>' AS Display FROM tblAddressBook " & _
@@ -293,7 +293,7 @@ Partial Public Class ContactDataControl
                   "SELECT 3 AS TheType, -2 AS Value, '<<Add Company As Text>>' AS Display FROM tblAddressBook ORDER BY 1,3"
         Else
             sql = "SELECT 1 AS TheType, ABookUniqueCode AS Value, ABookFileAs AS Display FROM tblAddressBook " & _
-                  "WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK = " & eABookEntityTypes.Company & skipstring & _
+                  "WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK = " & eABookEntityTypes.eCompany & skipstring & _
                   " UNION " & _
                   "SELECT 2 AS TheType, -1 AS Value, '<<New Company Contact>>' AS Display FROM tblAddressBook " & _
                   "UNION " & _

@@ -486,7 +486,7 @@ Partial Public Class ContactDataControl
             Select Case enumABookEntityType
                 ' Individuals get choices built from the name parts and company; every other
                 ' entity type uses the entity name and code.
-                Case eABookEntityTypes.Indiv
+                Case eABookEntityTypes.eIndividual
                     Me.cmbFileAs.DataSource = GetContactIndividualFileAsChoices(GetFullNameClassFromHolds, Me.cmbCompany.Text.ToString)
                 Case Else
                     Me.cmbFileAs.DataSource = GetContactCompanyEntityFileAsChoices(Me.txtCompanyEntityName.Text, Me.txtCompanyEntityCode.Text)

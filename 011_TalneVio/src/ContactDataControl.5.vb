@@ -79,9 +79,9 @@ Partial Public Class ContactDataControl
             ' Screen values are copied into the object only when the chosen type differs from the
             ' object's current class. Without this, typed edits would be lost when the object is
             ' replaced below.
-            If (newContactEntityType = FenriLio.Enums.eABookEntityTypes.Individual And Not TypeOf (myContact) Is ZallaLix.clsAddressBookIndividual) _
-                    Or (newContactEntityType = FenriLio.Enums.eABookEntityTypes.Organization And Not TypeOf (myContact) Is ZallaLix.clsAddressBookEntity) _
-                    Or (newContactEntityType = FenriLio.Enums.eABookEntityTypes.Company And Not TypeOf (myContact) Is ZallaLix.clsAddressBookCompany) Then
+            If (newContactEntityType = FenriLio.Enums.eABookEntityTypes.eIndividual And Not TypeOf (myContact) Is ZallaLix.clsAddressBookIndividual) _
+                    Or (newContactEntityType = FenriLio.Enums.eABookEntityTypes.eEntity And Not TypeOf (myContact) Is ZallaLix.clsAddressBookEntity) _
+                    Or (newContactEntityType = FenriLio.Enums.eABookEntityTypes.eCompany And Not TypeOf (myContact) Is ZallaLix.clsAddressBookCompany) Then
                 'going to another type of contact, so take the values from the contact into the contact object
                 Call FillAndGetContactObject()
             End If
@@ -90,7 +90,7 @@ Partial Public Class ContactDataControl
             End If
         End If
         Select Case newContactEntityType
-            Case FenriLio.Enums.eABookEntityTypes.Individual
+            Case FenriLio.Enums.eABookEntityTypes.eIndividual
                 If Not (myContact Is Nothing) AndAlso Not TypeOf (myContact) Is ZallaLix.clsAddressBookIndividual Then
                     ' The new individual is built from the current contact. Name parts come from
                     ' oldIndividual, because the company or organization object does not carry
@@ -139,7 +139,7 @@ Partial Public Class ContactDataControl
                 btnAddress.Visible = False
                 lblAddress.Text = "Business Address"
                 mCurrentLocType = "Business"
-                If newContactEntityType = FenriLio.Enums.eABookEntityTypes.Organization Then
+                If newContactEntityType = FenriLio.Enums.eABookEntityTypes.eEntity Then
                     If Not (myContact Is Nothing) AndAlso Not TypeOf (myContact) Is ZallaLix.clsAddressBookEntity Then
                         If TypeOf (myContact) Is ZallaLix.clsAddressBookIndividual Then
                             ' Remembered here too, so a later switch back to Individual can
@@ -154,7 +154,7 @@ Partial Public Class ContactDataControl
                     lblCompanyEntityCode.Text = "Entity Code"
                     lblCompanyEntityDescription.Text = "Entity Description"
                     frameCompanyEntityPhone.Text = "Entity Phone Numbers"
-                ElseIf newContactEntityType = FenriLio.Enums.eABookEntityTypes.Company Then
+                ElseIf newContactEntityType = FenriLio.Enums.eABookEntityTypes.eCompany Then
                     If Not (myContact Is Nothing) AndAlso Not TypeOf (myContact) Is ZallaLix.clsAddressBookCompany Then
                         If TypeOf (myContact) Is ZallaLix.clsAddressBookIndividual Then
                             oldIndividual = myContact
@@ -289,7 +289,7 @@ Partial Public Class ContactDataControl
                         ' Duplicate check covers only non-deleted companies, matching either the
                         ' company name or File As. Apostrophes are escaped before the name goes
                         ' into the SQL text.
-                        Dim TempData As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookUniqueCode FROM tblAddressBook WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK=" & FenriLio.Enums.eABookEntityTypes.Company & " AND (ABookCompanyName='" & TalneVio.Global.Functions.SQLFormat.Apostrophe(tempStr) & "' OR ABookFileAs='" & TalneVio.Global.Functions.SQLFormat.Apostrophe(tempStr) & "')", False)
+                        Dim TempData As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookUniqueCode FROM tblAddressBook WHERE NOT ABookDeleted=1 AND ABookEntityTypeUC_FK=" & FenriLio.Enums.eABookEntityTypes.eCompany & " AND (ABookCompanyName='" & TalneVio.Global.Functions.SQLFormat.Apostrophe(tempStr) & "' OR ABookFileAs='" & TalneVio.Global.Functions.SQLFormat.Apostrophe(tempStr) & "')", False)
                         ' No match means a new company record is saved. A match reuses the first
                         ' existing one, so the same name is not added twice.
                         If TempData.Rows.Count = 0 Then

@@ -100,7 +100,7 @@ Partial Public Class ContactForm
 
         mCurrentUser = FenriLio.PublicVariables.CurrentUserID
         mUniqueCode = pUniqueCode
-        ContactDocumentControl.SetupNewControl(eTables.Contact, mUniqueCode, eDocumentTypes.Contact, "Contact")
+        ContactDocumentControl.SetupNewControl(eTables.eContactTable, mUniqueCode, eDocumentTypes.eDocument, "Contact")
         ContactDocumentControl.RefreshGridEx()
 
         ' Any nonzero code counts as True, meaning an existing contact; 0 means a new record.
@@ -152,7 +152,7 @@ Partial Public Class ContactForm
                 mContact.RelatedEntryTypes = "'" + entrytype + "'"
             End If
 
-            If clsSYSATRAGlobal.SoftwareLevel > eSoftwareLevel.Individual Then
+            If clsSYSATRAGlobal.SoftwareLevel > eSoftwareLevel.eBasic Then
                 'get default ownership info for new record
                 ContactOwnershipInfo = frmContactOwnership.OpenForNew
                 ' Cancelling the ownership dialog disposes the form, and Edit returns 0 without
@@ -236,7 +236,7 @@ Partial Public Class ContactForm
     Private Sub DataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If mEditMode = DataFormEditMode.ViewOnly Then
             If Not DisableViewOnlyMsg Then
-                MsgBoxes.FormIsReadOnly(eTables.Contact)
+                MsgBoxes.FormIsReadOnly(eTables.eContactTable)
                 DisableViewOnlyMsg = True
             End If
             ContactControl.DidDataChange = False
@@ -271,7 +271,7 @@ Partial Public Class ContactForm
             Dim ChooseContactForm As frmChooseContact
 
             ' Restricted entries block editing only above the Individual software level.
-            If RestrictedContacts And clsSYSATRAGlobal.SoftwareLevel > eSoftwareLevel.Individual Then
+            If RestrictedContacts And clsSYSATRAGlobal.SoftwareLevel > eSoftwareLevel.eBasic Then
                 MsgBoxes.RestrictedItemsCantEdit()
             Else
                 ChooseContactForm = New frmChooseContact
@@ -333,7 +333,7 @@ Partial Public Class ContactForm
                 ' the AddressBookSoftwareLevel2 right above Individual level see the duplicate's
                 ' name and owner.
                 If dupeABookUC > 0 Then
-                    If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.Individual Then
+                    If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
                         message = "There is a duplicate contact in the system: " & Functions.Contact.GetContactFileAsName(dupeABookUC) & ".  Would you like to save anyway?"
 
                     Else
@@ -565,7 +565,7 @@ Partial Public Class ContactForm
         End If
 
 
-        FaxCoverSheet.OpenToPrint(eTables.Contact, mContact)
+        FaxCoverSheet.OpenToPrint(eTables.eContactTable, mContact)
 
     End Sub
 

@@ -180,16 +180,16 @@ Partial Public Class ContactForm
 
     Private Sub ContactControl_ChangedEntityType(ByVal sender As Object, ByVal NewEntityType As FenriLio.Enums.eABookEntityTypes, ByVal NewContactObject As ZallaLix.clsAddressBook) Handles ContactControl.ChangedEntityType
         Select Case NewEntityType
-            Case Enums.eABookEntityTypes.Individual
+            Case Enums.eABookEntityTypes.eIndividual
                 ' Tab 1 is shared: it shows company contacts for a company and members for an
                 ' entity, and it is hidden for an individual.
                 tabContact.TabPages(1).TabVisible = False
-            Case Enums.eABookEntityTypes.Company
+            Case Enums.eABookEntityTypes.eCompany
                 tabContact.TabPages(1).TabVisible = True
                 tabContact.TabPages(1).Text = "Company Contacts"
                 ContactCompanyContactListDataControl.Visible = True
                 ContactOEMemberListDataControl.Visible = False
-            Case Enums.eABookEntityTypes.OtherEntity
+            Case Enums.eABookEntityTypes.eEntity
                 tabContact.TabPages(1).TabVisible = True
                 tabContact.TabPages(1).Text = "Entity Members"
                 ContactCompanyContactListDataControl.Visible = False
@@ -270,7 +270,7 @@ Partial Public Class ContactForm
 
         ' A saved contact is excluded from the chooser so an entity can never list itself as a
         ' member.
-        strWhere = "ABookEntityTypeUC_FK=" & FenriLio.Enums.eABookClassTypes.OtherEntity
+        strWhere = "ABookEntityTypeUC_FK=" & FenriLio.Enums.eABookEntityTypes.eEntity
         If Not mContact Is Nothing Then
             If mContact.UniqueCode > 0 Then
                 strWhere = strWhere & " AND ABookUniqueCode<>" & mContact.UniqueCode
@@ -368,7 +368,7 @@ Partial Public Class ContactForm
         ' loads again. Any change flag is then forced back to False.
         If mEditMode = DataFormEditMode.ViewOnly Then
             If Not DisableViewOnlyMsg Then
-                MsgBoxes.FormIsReadOnly(FenriLio.Enums.eTables.Contacts)
+                MsgBoxes.FormIsReadOnly(FenriLio.Enums.eTables.eContactTable)
                 DisableViewOnlyMsg = True
             End If
             ContactControl.DidDataChange = False
@@ -397,7 +397,7 @@ Partial Public Class ContactForm
         ' the company list.
         CheckIfLenderTypeCompanyShowAddressTo = Nothing
         TypeCode = Functions.Data.GetCommaSeparatedStringFromDataTable(ContactControl.EntryTypeTable, "Value", False, "", False, ",", False)
-        IsEntityMember = Functions.Contact.IsClassTypeAmongEntryTypes(TypeCode, FenriLio.Enums.eABookClassTypes.OtherEntity)
+        IsEntityMember = Functions.Contact.IsClassTypeAmongEntryTypes(TypeCode, FenriLio.Enums.eABookEntityTypes.eEntity)
         ContactCompanyContactListDataControl.ShowHideAddressTo(IsEntityMember)
     End Function
 
@@ -407,7 +407,7 @@ Partial Public Class ContactForm
 
         ' Security rights gate commands only above PersonalSolo. At PersonalSolo, delete stays
         ' enabled and ownership is hidden.
-        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.PersonalSolo Then
+        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             If sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.CanDeleteDataAndPrint) = False Then
                 UiCommandManager1.CommandBars.Item("CommandBar1").Commands.Item("cmdDelete2").Visible = Janus.Windows.UI.InheritableBoolean.False
             Else
@@ -467,7 +467,7 @@ Partial Public Class ContactForm
         ' mContact must be loaded first.
         If mUniqueCode = 0 Then
             mEditMode = DataFormEditMode.AddNew
-        ElseIf SoftwareLevel = FenriLio.Enums.eSoftwareLevel.PersonalSolo Then
+        ElseIf SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             mEditMode = DataFormEditMode.Edit
         Else
             If mContact.OwnerID = "" Then 'if it has no owner then everyone can edit it if they have the rights to edit contacts

@@ -63,7 +63,7 @@ Partial Public Class ContactForm
         ' The handler is attached only on the first call. Calling again with True would attach
         ' DataChanged twice.
         If firsttime Then
-            fvCustomAttributes.SetupNewControl(eTables.tblAddressBook, mUniqueCode, ea, mContact.CustomAttributeCollection)
+            fvCustomAttributes.SetupNewControl(eTables.eContactTable, mUniqueCode, ea, mContact.CustomAttributeCollection)
             AddHandler fvCustomAttributes.ChangedItems, AddressOf DataChanged
         Else
             fvCustomAttributes.ChangeClassification(ea)
@@ -84,14 +84,14 @@ Partial Public Class ContactForm
         ' The grid columns come from these aliases. Hidden_ columns are read and written by key
         ' throughout this form, so renaming an alias breaks those lookups. EMailDocName is
         ' selected twice: once as the visible picker and once as a hidden copy of the name.
-        ActionColDataTable = GridEx.FillGridExWithSql(gexActionPlan, "SELECT ABookActionPlanUC AS Hidden_ABookActionPlanUC, ABookActionPlanABookUC_FK AS Hidden_ABookActionPlanABookUC_FK, ABookActionPlanTemplate AS [Plan], ABookActionPlanCompleted AS Completed, ABookActionPlanEvent AS Event, ABookActionPlanEMailDocName as [Docs or Emails], ABookActionPlanDate AS Date, ABookActionPlanExportAppt AS [Export Appt], ABookActionPlanExportToDo as [Export To Do], ABookActionPlanComments as Information, ABookActionPlanApptUC_FK AS Hidden_ABookActionPlanApptUC_FK, ABookActionPlanToDoUC_FK AS Hidden_ABookActionPlanToDoUC_FK, ABookActionPlanEMailDocUC_FK as Hidden_ABookActionPlanEMailDocUC_FK, ABookActionPlanEMailDocName as Hidden_ABookActionPlanEMailDocName FROM tblABookActionPlan WHERE ABookActionPlanUC = -1", True, True, True, False, False, True, False, False, False)
+        ActionColDataTable = TalneVio.Global.Functions.GridEx.FillGridExWithSql(gexActionPlan, "SELECT ABookActionPlanUC AS Hidden_ABookActionPlanUC, ABookActionPlanABookUC_FK AS Hidden_ABookActionPlanABookUC_FK, ABookActionPlanTemplate AS [Plan], ABookActionPlanCompleted AS Completed, ABookActionPlanEvent AS Event, ABookActionPlanEMailDocName as [Docs or Emails], ABookActionPlanDate AS Date, ABookActionPlanExportAppt AS [Export Appt], ABookActionPlanExportToDo as [Export To Do], ABookActionPlanComments as Information, ABookActionPlanApptUC_FK AS Hidden_ABookActionPlanApptUC_FK, ABookActionPlanToDoUC_FK AS Hidden_ABookActionPlanToDoUC_FK, ABookActionPlanEMailDocUC_FK as Hidden_ABookActionPlanEMailDocUC_FK, ABookActionPlanEMailDocName as Hidden_ABookActionPlanEMailDocName FROM tblABookActionPlan WHERE ABookActionPlanUC = -1", True, True, True, False, False, True, False, False, False)
 
         gexActionPlan.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.True
         gexActionPlan.AllowAddNew = Janus.Windows.GridEX.InheritableBoolean.True
 
         ' Value and display are the same text, so the Event cell stores the event name itself.
         strNewSQL = "SELECT ProcSchedTypeEvent as Value, ProcSchedTypeEvent as Display FROM tblProcSchedTypes"
-        GridEx.FillGridExValueList(gexActionPlan, strNewSQL, "Event", True)
+        TalneVio.Global.Functions.GridEx.FillGridExValueList(gexActionPlan, strNewSQL, "Event", True)
 
         gexActionPlan.RootTable.Columns("Event").Width = 160
         gexActionPlan.RootTable.Columns("Information").Width = 200
@@ -122,11 +122,11 @@ Partial Public Class ContactForm
                 ' entered stamps. Other rows are reloaded and get modified stamps.
                 If Val(ActionColDataTable.Rows(j).Item("Hidden_ABookActionPlanUC") & "") = 0 Then
                     ContactActionPlan = New ZallaLix.clsAddressBookActionPlan
-                    ContactActionPlan.ABookActionPlanDateTimeEntered = GetNow("")
+                    ContactActionPlan.ABookActionPlanDateTimeEntered = FenriLio.Functions.Dates.GetNow("")
                     ContactActionPlan.ABookActionPlanWhoEnteredUserLogin_FK = CurrentUserID
                 Else
                     ContactActionPlan = qry.GetABookActionPlan(CLng(Val(ActionColDataTable.Rows(j).Item("Hidden_ABookActionPlanUC") & "")))
-                    ContactActionPlan.ABookActionPlanDateTimeModified = GetNow("")
+                    ContactActionPlan.ABookActionPlanDateTimeModified = FenriLio.Functions.Dates.GetNow("")
                     ContactActionPlan.ABookActionPlanWhoModifiedUserLogin_FK = CurrentUserID
                 End If
 
@@ -166,15 +166,15 @@ Partial Public Class ContactForm
             ' The FK must be read from the value before the visible cell is overwritten with the
             ' display text. In the other order the document name would be stored as the key.
             If e.Column.Key = "Docs or Emails" Then
-                selectedvalue = GridEx.GetSelectedCellValue(gexActionPlan, "Docs or Emails", True, False)
-                GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocUC_FK", selectedvalue, True, False)
-                selectedvalue = GridEx.GetSelectedCellValue(gexActionPlan, "Docs or Emails", True, True)
-                GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocName", selectedvalue, True, False)
-                GridEx.SetSelectedCellValue(gexActionPlan, "Docs or Emails", selectedvalue, True, False)
+                selectedvalue = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Docs or Emails", True, False)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocUC_FK", selectedvalue, True, False)
+                selectedvalue = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Docs or Emails", True, True)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocName", selectedvalue, True, False)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Docs or Emails", selectedvalue, True, False)
             End If
             ' Any committed cell edit flags the row so FillActionPlanCollectionObject marks it to
             ' save.
-            GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_MarkToSave", CStr(True), True, False)
+            TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_MarkToSave", CStr(True), True, False)
             ContactControl.DidDataChange = True
             cmdExport.Enabled = True
             cmdPrintPS.Enabled = True
@@ -191,21 +191,21 @@ Partial Public Class ContactForm
             ' Send Email and Create Document may repeat in a plan. Other events must be unique,
             ' and a value equal to the initial one is not checked.
             If selectedvalue <> e.InitialValue & "" And selectedvalue <> "Send Email" And selectedvalue <> "Create Document" Then
-                If GridEx.FindInGridex(gexActionPlan, "Event", selectedvalue, CInt(GridEx.GetSelectedCellRowNum(gexActionPlan)), False, False) Then
+                If TalneVio.Global.Functions.GridEx.FindInGridex(gexActionPlan, "Event", selectedvalue, CInt(TalneVio.Global.Functions.GridEx.GetSelectedCellRowNum(gexActionPlan)), False, False) Then
                     MsgBoxes.DuplicateInfo("An Processing Schedule entry for '" & selectedvalue & "' already exists in the List!  Please correct!")
                     e.Value = e.InitialValue
                     e.Cancel = True
                 End If
                 ' Changing the event clears the linked document or email in all three columns.
-                GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocUC_FK", "", True, True)
-                GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocName", "", True, False)
-                GridEx.SetSelectedCellValue(gexActionPlan, "Docs or Emails", "", True, False)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocUC_FK", "", True, True)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocName", "", True, False)
+                TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Docs or Emails", "", True, False)
             End If
         ElseIf e.Column.Key = "Date" Then
             selectedvalue = e.Value & ""
             ' The Date cannot be cleared while Export Appt is ticked. This mirrors the check in
             ' CellValueChanged, which blocks ticking the box without a Date.
-            If Misc.GetBooleanFromString(GridEx.GetSelectedCellValue(gexActionPlan, "Export Appt", True, False)) AndAlso selectedvalue = "" Then
+            If TalneVio.Global.Functions.Misc.GetBooleanFromString(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Export Appt", True, False)) AndAlso selectedvalue = "" Then
                 MsgBoxes.StandardWarning("Items on the schedule to be exported as an appointment must have a 'Date'!", "TalneVio")
                 e.Value = e.InitialValue
                 e.Cancel = True
@@ -251,7 +251,7 @@ Partial Public Class ContactForm
             stExportAppt = CStr(ActionColDataTable.Rows(i).Item("Export Appt") & "")
             ' Only the exact string "True" exports.
             If stExportAppt = "True" Then
-                apptID = Calendar.AddAppointmentToSRDBAndCalendar(apptID, stActionPlan, stDate, stBlank, blnCompleted, abID, ContactControl.cmbFileAs.Text & " - " & stActionPlan, "")
+                apptID = TalneVio.Global.Functions.Calendar.AddAppointmentToSRDBAndCalendar(apptID, stActionPlan, stDate, stBlank, blnCompleted, abID, ContactControl.cmbFileAs.Text & " - " & stActionPlan, "")
                 ' The returned key is written back to the row and saved. A later export passes
                 ' this key instead of 0.
                 ActionColDataTable.Rows(i).Item("Hidden_ABookActionPlanApptUC_FK") = apptID
@@ -260,7 +260,7 @@ Partial Public Class ContactForm
 
             stExportToDo = CStr(ActionColDataTable.Rows(i).Item("Export To Do") & "")
             If stExportToDo = "True" Then
-                todoID = Calendar.AddToDo(todoID, stActionPlan, stDate, stBlank, blnCompleted, abID, ContactControl.cmbFileAs.Text & " - " & stActionPlan, "")
+                todoID = TalneVio.Global.Functions.Calendar.AddToDo(todoID, stActionPlan, stDate, stBlank, blnCompleted, abID, ContactControl.cmbFileAs.Text & " - " & stActionPlan, "")
                 ActionColDataTable.Rows(i).Item("Hidden_ABookActionPlanToDoUC_FK") = todoID
                 exportrtn = objActionPlan.SaveABookActionPlanToDoKeys(actionid, todoID)
             End If
@@ -276,11 +276,11 @@ Partial Public Class ContactForm
         Dim stype As Janus.Windows.GridEX.RowType
         Dim selectedrow As Integer
 
-        r = GridEx.GetSelectedRow(gexActionPlan, False)
+        r = TalneVio.Global.Functions.GridEx.GetSelectedRow(gexActionPlan, False)
         If r IsNot Nothing Then selectedrow = r.RowIndex
         ' With no rows, both delete buttons keep their current state.
         If ActionColDataTable.Rows.Count = 0 Then GoTo SkipFill
-        stype = GridEx.GetSelectedRowType(gexActionPlan)
+        stype = TalneVio.Global.Functions.GridEx.GetSelectedRowType(gexActionPlan)
         If selectedrow <> gexActionPlan.RowCount Then
             cmdDeleteActionPlan.Enabled = IIf(stype = Janus.Windows.GridEX.RowType.Record, True, False)
             cmdDeleteActionPlanGroup.Enabled = IIf(stype = Janus.Windows.GridEX.RowType.GroupHeader, True, False)
@@ -322,7 +322,7 @@ SkipFill:
         mb = MsgBoxes.StandardQuestion("Are you sure you want to delete?" & ControlChars.CrLf & "(You will not be able to undo this operation.)", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Delete?")
         ' The dialog offers Yes, No and Cancel, and only Yes deletes.
         If mb <> MsgBoxResult.Yes Then Exit Sub
-        r = GridEx.GetSelectedRow(gexActionPlan, False)
+        r = TalneVio.Global.Functions.GridEx.GetSelectedRow(gexActionPlan, False)
         If r IsNot Nothing Then rownum = r.RowIndex Else Exit Sub
 
         RemoveActionPlanRow(gexActionPlan.DataSource, rownum)
@@ -347,7 +347,7 @@ SkipFill:
             Exit Sub
         End If
 
-        Dim stEventType As String = GridEx.GetSelectedCellValue(gexActionPlan, "Event", True, True)
+        Dim stEventType As String = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Event", True, True)
         If stEventType = "" Then
             MsgBox("You must enter an 'Event Type'!", MsgBoxStyle.Exclamation, "Missing Info")
             gexActionPlan.Col = gexActionPlan.RootTable.Columns("Event").Position
@@ -368,11 +368,11 @@ SkipFill:
             gexActionPlan.UpdateData()
             dontaddrow = False
             Dim stDate As String
-            If Misc.GetBooleanFromString(GridEx.GetSelectedCellValue(gexActionPlan, "Export Appt", True, False)) Then
-                stDate = GridEx.GetSelectedCellValue(gexActionPlan, "Date", True, True)
+            If TalneVio.Global.Functions.Misc.GetBooleanFromString(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Export Appt", True, False)) Then
+                stDate = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Date", True, True)
                 If stDate = "" Then
                     p = True
-                    GridEx.SetSelectedCellValue(gexActionPlan, "Export Appt", "False", True, False)
+                    TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Export Appt", "False", True, False)
                     p = False
                     MsgBoxes.StandardWarning("Before you can export an appointment, you must enter a 'Date'!", "TalneVio")
                     gexActionPlan.Col = gexActionPlan.RootTable.Columns("Date").Position
@@ -396,13 +396,13 @@ SkipFill:
         Dim s As String
 
         IsRowEmpty = False
-        s = GridEx.GetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanUC", True, True)
+        s = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanUC", True, True)
         If s & "" = "" Then
-            s = GridEx.GetSelectedCellValue(gexActionPlan, "Date", True, True)
+            s = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Date", True, True)
             If s & "" = "" Then
-                s = GridEx.GetSelectedCellValue(gexActionPlan, "Information", True, True)
+                s = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Information", True, True)
                 If s & "" = "" Then
-                    s = GridEx.GetSelectedCellValue(gexActionPlan, "Event", True, True)
+                    s = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexActionPlan, "Event", True, True)
                     If s & "" = "" Then
                         IsRowEmpty = True
                     End If

@@ -60,39 +60,39 @@ Public Class ContactProfileDataControl
             TypeOf profile Is ZallaLix.clsAddressBookProfileInvestorCommercial Or _
             TypeOf profile Is ZallaLix.clsAddressBookProfileLenderCommercial Or _
             TypeOf profile Is ZallaLix.clsAddressBookProfileTenantCommercial Then
-            existingdealtypeuc = Global.FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+            existingdealtypeuc = Global.FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
         Else
-            existingdealtypeuc = Global.FenriLio.Enums.eABookProfileDealViewTypes.Residential
+            existingdealtypeuc = Global.FenriLio.Enums.eABookProfileDealViewTypes.eResidential
         End If
 
         'Convert the profile
         Select Case typ
-            Case FenriLio.Enums.eABookProfileTypes.Buyer
+            Case FenriLio.Enums.eABookProfileTypes.eBuyer
                 Select Case existingdealtypeuc
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
                         Return New ZallaLix.clsAddressBookProfileBuyerCommercial(profile)
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Residential
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eResidential
                         Return New ZallaLix.clsAddressBookProfileBuyerResidential(profile)
                 End Select
-            Case FenriLio.Enums.eABookProfileTypes.Investor
+            Case FenriLio.Enums.eABookProfileTypes.eInvestor
                 Select Case existingdealtypeuc
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
                         Return New ZallaLix.clsAddressBookProfileInvestorCommercial(profile)
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Residential
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eResidential
                         Return New ZallaLix.clsAddressBookProfileInvestorResidential(profile)
                 End Select
-            Case FenriLio.Enums.eABookProfileTypes.Lender
+            Case FenriLio.Enums.eABookProfileTypes.eLender
                 Select Case existingdealtypeuc
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
                         Return New ZallaLix.clsAddressBookProfileLenderCommercial(profile)
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Residential
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eResidential
                         Return New ZallaLix.clsAddressBookProfileLenderResidential(profile)
                 End Select
-            Case FenriLio.Enums.eABookProfileTypes.Tenant
+            Case FenriLio.Enums.eABookProfileTypes.eTenant
                 Select Case existingdealtypeuc
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Commercial
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eCommercial
                         Return New ZallaLix.clsAddressBookProfileTenantCommercial(profile)
-                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.Residential
+                    Case Global.FenriLio.Enums.eABookProfileDealViewTypes.eResidential
                         Return New ZallaLix.clsAddressBookProfileTenantResidential(profile)
                 End Select
         End Select

@@ -28,7 +28,7 @@ Partial Public Class ContactProfileInvestorDataControl
         If Not TypeOf Profile Is clsAddressBookProfileInvestorCommercial And Not TypeOf Profile Is clsAddressBookProfileInvestorResidential Then
             ' The converted profile is written back to the same index so a later save stores
             ' the converted object rather than the old one.
-            Profile = ConvertProfile(Profile, eABookProfileTypes.BuyerInvestor)
+            Profile = ConvertProfile(Profile, eABookProfileTypes.eInvestor)
             ProfileCollection(ProfileIndex) = Profile
         End If
 
@@ -155,7 +155,7 @@ Partial Public Class ContactProfileInvestorDataControl
         'Changes the controls on screen to reflect the deal type you selected
 
         'If they chose commerical
-        If dealtypeuc = eABookProfileDealViewTypes.Commercial Then
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
 
             'First thing check if the Profile we have is the correct type, if not change the profile
             If Not Profile Is Nothing And Not TypeOf Profile Is clsAddressBookProfileInvestorCommercial Then
@@ -177,7 +177,7 @@ Partial Public Class ContactProfileInvestorDataControl
             frameStyleofHome.Visible = False
             framePropertyTypes.Left = 116
 
-        ElseIf dealtypeuc = eABookProfileDealViewTypes.Residential Then
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
 
             'First thing check if the Profile we have is the correct type, if not change the profile
             If Not Profile Is Nothing And Not TypeOf Profile Is clsAddressBookProfileInvestorResidential Then
@@ -205,9 +205,9 @@ Partial Public Class ContactProfileInvestorDataControl
 
         ' The calculator matches the current view; any other view value opens nothing.
         Select Case DealTypeViewUC
-            Case eABookProfileDealViewTypes.Commercial
+            Case eABookProfileDealViewTypes.eCommercial
                 CPBuyerInvestorComCalcForm.OpenForm(Me.ContactForm, Profile, Me)
-            Case eABookProfileDealViewTypes.Residential
+            Case eABookProfileDealViewTypes.eResidential
                 CPBuyerInvestorResCalcForm.OpenForm(Me.ContactForm, Profile, Me)
         End Select
 
@@ -254,7 +254,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
         ' Commercial lists every classification whose class type is not 1, and residential
         ' lists only class type 1.
-        Dim SQLPropertyTypes As String = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.Commercial, "<>", "=") & "1 ORDER BY PropertyClassificationType"
+        Dim SQLPropertyTypes As String = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 ORDER BY PropertyClassificationType"
         Dim datasource As DataTable = Functions.Data.GetDataTable(SQLPropertyTypes, False)
         Dim displaysource As DataTable = gexPropertyTypes.DataSource.copy
         Dim choosefrm As New frmChoose

@@ -41,7 +41,7 @@ Partial Public Class ContactProfileLenderDataControl
         ' written back into the collection so the collection and this panel share the same
         ' object that FillProfileObject later edits.
         If Not TypeOf Profile Is clsAddressBookProfileLenderCommercial And Not TypeOf Profile Is clsAddressBookProfileLenderResidential Then
-            Profile = Me.ConvertProfile(Profile, eABookProfileTypes.Lender)
+            Profile = Me.ConvertProfile(Profile, eABookProfileTypes.eLender)
             ProfileCollection(ProfileIndex) = Profile
         End If
 
@@ -237,7 +237,7 @@ Partial Public Class ContactProfileLenderDataControl
     ''' </summary>
     Public Overrides Sub SetupDealTypeView(ByVal dealtypeuc As FenriLio.Enums.eABookProfileDealViewTypes)
 
-        If dealtypeuc = eABookProfileDealViewTypes.Commercial Then
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
 
             ' Build the new object before disposing the old one, so the constructor can still
             ' read from it. After the Dispose the old object is dead and must not be used.
@@ -254,7 +254,7 @@ Partial Public Class ContactProfileLenderDataControl
             gbConforming.Visible = False
             gbNonConforming.Visible = False
 
-        ElseIf dealtypeuc = eABookProfileDealViewTypes.Residential Then
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
 
             ' Same replacement as in the commercial branch, in the other direction.
             If Not Me.Profile Is Nothing And Not TypeOf Profile Is clsAddressBookProfileLenderResidential Then
@@ -281,7 +281,7 @@ Partial Public Class ContactProfileLenderDataControl
 
         ' The commercial view offers every class whose PropertyClassTypeUC_FK is not 1. Any
         ' other view, not only residential, offers those equal to 1.
-        Dim sql As String = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.Commercial, "<>", "=") & "1 ORDER BY PropertyClassificationType"
+        Dim sql As String = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 ORDER BY PropertyClassificationType"
         Dim sourcetable As DataTable = Data.GetDataTable(sql, False)
         ' The chooser works on a copy of the grid table. The copy is always bound back
         ' afterwards, replacing the grid's previous table.

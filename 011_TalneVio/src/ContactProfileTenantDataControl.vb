@@ -50,7 +50,7 @@ Public Class ContactProfileTenantDataControl
         ' same index. Otherwise the collection would keep the old object while this control edited
         ' the new one.
         If Not (TypeOf Profile Is clsAddressBookProfileTenantCommercial) And Not (TypeOf Profile Is clsAddressBookProfileTenantResidential) Then
-            Profile = ConvertProfile(Profile, eABookProfileTypes.Tenant)
+            Profile = ConvertProfile(Profile, eABookProfileTypes.eTenant)
             ProfileCollection.Item(ProfileIndex) = Profile
         End If
 
@@ -204,7 +204,7 @@ Public Class ContactProfileTenantDataControl
 
     Public Overrides Sub SetupDealTypeView(ByVal dealtypeuc As FenriLio.Enums.eABookProfileDealViewTypes)
         'Hide/Show Controls
-        If dealtypeuc = eABookProfileDealViewTypes.Commercial Then
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
             ' Switching view replaces the profile object with one of the other subtype, built from
             ' the current one. It is built before the old entry in the collection is disposed,
             ' because the constructor reads the old profile. The new object is then stored at the
@@ -223,7 +223,7 @@ Public Class ContactProfileTenantDataControl
             ' In the commercial view the property-types frame sits left of the industries frame,
             ' at 16 and 216.
             framePropertyTypes.Left = 16
-        ElseIf dealtypeuc = eABookProfileDealViewTypes.Residential Then
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
             If Not Profile Is Nothing And Not TypeOf Profile Is clsAddressBookProfileTenantResidential Then
                 Profile = New clsAddressBookProfileTenantResidential(Profile)
                 ProfileCollection.Item(ProfileIndex).Dispose()
@@ -259,7 +259,7 @@ Public Class ContactProfileTenantDataControl
         sSQL = "SELECT PropertyClassificationUC as HiddenUC, " &
             "PropertyClassificationType as Display " &
             "FROM tblPropertyClassification " &
-            "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.Commercial, "<>", "=") & "1 " &
+            "WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 " &
             "ORDER BY PropertyClassificationType"
 
         dt = Functions.Data.GetDataTable(sSQL, False)

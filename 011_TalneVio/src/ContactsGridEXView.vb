@@ -31,7 +31,7 @@ Public Class ContactsGridEXView
             End If
 
             ' SOHO level skips the per-contact check, so every contact is editable there.
-            If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.SOHO Then
+            If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
                 CanEdit = True
             Else
                 oBusinessLogic = New SRBusinessLogic.SRBLAddressBook
@@ -69,7 +69,7 @@ Public Class ContactsGridEXView
 
 
         'Grab the current selected view
-        If (LayoutRefreshCall = True Or clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.SOHO) Then
+        If (LayoutRefreshCall = True Or clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic) Then
             layoutCurrentView = GridEX.FindLayout(TalneVioApp.ab.CurrentGridExLayoutView(0))
 
             TalneVioApp.MainForm.UpdateProgressBar(15)

@@ -54,7 +54,7 @@ Public Class ContactsSubFolder
 
 		' Contacts are only fetched at software level R. At other levels DataProvider keeps
 		' whatever it held before this call.
-		If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.R Then
+		If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
 			Dim Dal As SRBusinessLogic.SRBLAddressBook
 
 			Dal = New SRBusinessLogic.SRBLAddressBook

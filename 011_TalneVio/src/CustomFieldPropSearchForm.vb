@@ -26,7 +26,7 @@ Public Class CustomFieldPropSearchForm
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         ' Any table other than Properties is handled as deals.
-        If TypeTable = eTables.Properties Then
+        If TypeTable = eTables.ePropertyTable Then
             CustomSearch = FieldValueSearchContainerControl2.GetCustomAttributeSearchInfoObject("P.PropertyUC", "PCA")
             SearchForm.CustomSearch1 = CustomSearch
             ' VB string equality treats Nothing as "", so a null or empty WhereClause hides the

@@ -41,7 +41,7 @@ Public Class CustomFieldTableClassificationSetupForm
         Dim ScreenUCs As String
 
         ' The Residential level offers only Contacts and Properties.
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.Residential Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             ScreenNames = "Contacts,Properties"
             ScreenUCs = eSystemTable.Contact & "," & eSystemTable.Property
         Else
@@ -55,8 +55,8 @@ Public Class CustomFieldTableClassificationSetupForm
         ' over to the new list.
         cmb.SelectedValue = Nothing
         cmb.DataSource = dt
-        cmb.DisplayMember = FenriLio.Functions.DataTableHelper.ColumnNames.Display
-        cmb.ValueMember = FenriLio.Functions.DataTableHelper.ColumnNames.Value
+        cmb.DisplayMember = "Display"
+        cmb.ValueMember = "Value"
 
     End Sub
 

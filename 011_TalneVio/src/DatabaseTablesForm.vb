@@ -1390,7 +1390,7 @@ Public Class DatabaseTablesForm
 
             ' Unit class types never carry the condo flag. idvalue is set only for existing rows,
             ' so for a new row only the grid cell is cleared.
-            If selectedtable = eLogicalLookupTables.etblPropertyClassification And e.Column.Key = "Class Type" AndAlso e.Value = FenriLio.Enums.ePropClassType.cUnit Then
+            If selectedtable = eLogicalLookupTables.etblPropertyClassification And e.Column.Key = "Class Type" AndAlso e.Value = FenriLio.Enums.ePropClassType.eUnit Then
                 'clear the condo flag for the unit class type
                 If Val(idvalue) <> 0 Then
                     sqlupdate = "UPDATE tblPropertyClassification SET PropertyClassificationIsUnit=0 WHERE " & idcolname & "=" & idvalue
@@ -1459,7 +1459,7 @@ Public Class DatabaseTablesForm
         ElseIf frameNeighborhoodChoice.Visible = True And optNeighborhoodsByLocation.Checked = True And e.Column.Caption = "Location" Then
             e.Cancel = True
         ElseIf selectedtable = eLogicalLookupTables.etblPropertyClassification Then
-            If e.Column.Key = "Condo" And Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexSelectedTable, "Class Type", True, False)) = FenriLio.Enums.ePropClassType.cUnit Then
+            If e.Column.Key = "Condo" And Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexSelectedTable, "Class Type", True, False)) = FenriLio.Enums.ePropClassType.eUnit Then
                 e.Cancel = True
             End If
         End If

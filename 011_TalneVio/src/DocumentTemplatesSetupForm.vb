@@ -92,9 +92,9 @@ Public Class DocumentTemplatesSetupForm
         ' An empty selection reads as 0, which is All Documents, and adds no type filter.
         Select Case CLng(Val([Global].Functions.ComboBox.GetComboSelectionValue(Me.cmbTypes)))
             Case eDocTypes.eDocumentTemplates
-                sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateIsCreatable=1", FenriLio.Functions.SQLFormat.eConjuctionOperator.eAND)
+                sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateIsCreatable=1", FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
             Case eDocTypes.eMainDocsAndWebs
-                sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateIsMainCompanyDoc=1", FenriLio.Functions.SQLFormat.eConjuctionOperator.eAND)
+                sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateIsMainCompanyDoc=1", FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
         End Select
 
         ' The Deal screen is shown as Transaction, to match the "Transactions" entry in the screen
@@ -108,7 +108,7 @@ Public Class DocumentTemplatesSetupForm
         ' grouped by Type instead.
         Dim TableUC As Long = Val([Global].Functions.ComboBox.GetComboSelectionValue(Me.cmbChooseTable))
         If TableUC <> 0 Then
-            sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateTableUC_FK=" & TableUC, FenriLio.Functions.SQLFormat.eConjuctionOperator.eAND)
+            sFilter = FenriLio.Functions.SQLFormat.AddToWhere(sFilter, "DocTemplateTableUC_FK=" & TableUC, FenriLio.Functions.SQLFormat.eConjuctionOperator.AndOP)
         End If
 
         ' Hidden_Deleted, Hidden_UC, Type and Description are read back by column name elsewhere
@@ -213,18 +213,18 @@ Public Class DocumentTemplatesSetupForm
 
         ' The real estate level offers only the Contacts and Properties screens. The other levels
         ' offer all six, paired by position with the values below.
-        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.RealEstate Then
+        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             display = "Contacts,Properties"
-            value = CInt(FenriLio.Enums.eTable.eContacts) _
-                & "," & CInt(FenriLio.Enums.eTable.eProperty)
+            value = CInt(FenriLio.Enums.eTables.eContactTable) _
+                & "," & CInt(FenriLio.Enums.eTables.ePropertyTable)
         Else
             display = "Contacts,Properties,Transactions,Quote,Bid,Lease Offer"
-            value = CInt(FenriLio.Enums.eTable.eContacts) _
-                & "," & CInt(FenriLio.Enums.eTable.eProperty) _
-                & "," & CInt(FenriLio.Enums.eTable.eDeals) _
-                & "," & CInt(FenriLio.Enums.eTable.ePropertyCompRental) _
-                & "," & CInt(FenriLio.Enums.eTable.ePropertyCompSale) _
-                & "," & CInt(FenriLio.Enums.eTable.ePropertyCompSales)
+            value = CInt(FenriLio.Enums.eTables.eContactTable) _
+                & "," & CInt(FenriLio.Enums.eTables.ePropertyTable) _
+                & "," & CInt(FenriLio.Enums.eTables.eDealTable) _
+                & "," & CInt(FenriLio.Enums.eTables.ePropertyCompRentalTable) _
+                & "," & CInt(FenriLio.Enums.eTables.ePropertyCompSaleTable) _
+                & "," & CInt(FenriLio.Enums.eTables.ePropertyCompSaleTable)
         End If
 
         Dim dt As DataTable = FenriLio.Functions.DataTableHelper.MakeIntoDataTable(Split(value, ","), Split(display, ","))

@@ -379,9 +379,9 @@ Public Class DocumentTemplatesWizardForm
                             ' The returned path is empty when no document was created. It is
                             ' written to the setup control before the check, and the wizard then
                             ' stays on this page.
-                            sMsg = TalneVio.Global.Functions.Document.NewWordDocument(FenriLio.Enums.eTables.tblDocTemplates, 0, True)
+                            sMsg = TalneVio.Global.Functions.Document.NewWordDocument(FenriLio.Enums.eTables.eDocTemplatesTable, 0, True)
                         ElseIf Me.optExcel.Checked Then
-                            sMsg = TalneVio.Global.Functions.Document.NewExcel(FenriLio.Enums.eTables.tblDocTemplates, 0, True)
+                            sMsg = TalneVio.Global.Functions.Document.NewExcel(FenriLio.Enums.eTables.eDocTemplatesTable, 0, True)
                         End If
                         Me.DocumentTemplateSetupControl2.txtLocation.Text = sMsg
                         If sMsg = "" Then Exit Function

@@ -39,7 +39,7 @@ Public Class DocumentsGridEXView
 
         ' The grid is rebound only in stand-alone mode or when documents are not loaded by search.
         ' Otherwise it keeps its current rows until a search reloads them.
-        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.StandAlone Or (Not CBool(ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.LoadDocumentsGridBySearch)) Then
+        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Or (Not CBool(ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.LoadDocumentsGridBySearch)) Then
             layout.SetDataBinding(DataSource, "usp_GetDocuments")
             GridEX.SetDataBinding(DataSource, "usp_GetDocuments")
             GridEX.CurrentLayout = layout
@@ -151,7 +151,7 @@ Public Class DocumentsGridEXView
 
                 Document.DocumentDescription = strDescription
                 Document.DocumentIsWebsite = False
-                Document.DocumentType = eDocumentTypes.Document
+                Document.DocumentType = eDocumentTypes.eDocument
                 Document.DocumentWhoEnteredUserLogin_FK = FenriLio.PublicVariables.CurrentUserID
                 Document.DocumentLocationChosenByUser = documentLocationChosenByUser
                 doclogBL.SaveDocument(Document, 0, False)
@@ -363,7 +363,7 @@ NextIteration:
         strUCsForAllPropsDealsLists = FenriLio.PublicVariables.UcsForAllPropsDealsLists
 
         ' Get the security rights 
-        If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.StandAlone Then
+        If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             viewAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewAllProperties)
             updateAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eUpdateAllProperties)
             createAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eCreateAllProperties)

@@ -235,9 +235,9 @@ Public Class EmailDocProcess
     Private Sub UpdateTableAndRecordUC(ByVal listType As Integer, ByRef tableuc As Long, ByRef recorduc As Long)
         Select Case listType
             Case 0
-                tableuc = TalneVio.Global.Enums.eTables.tblAddressBook
+                tableuc = TalneVio.Global.Enums.eTables.eContactTable
             Case 1, 2, 3
-                tableuc = TalneVio.Global.Enums.eTables.tblDeals
+                tableuc = TalneVio.Global.Enums.eTables.eDealTable
                 recorduc = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(recorduc, listType)
         End Select
     End Sub

@@ -325,7 +325,7 @@ Public Class ErrorHandling
                   "Operating System:      " & c.OsName & " - " & c.OSVersion & vbCrLf & _
                   "Hardware:              " & c.Manufacturer & " - " & c.Model & " - " & c.SystemType & " - " & c.TotalPhysicalMemory & vbCrLf & _
                   "Windows Directory:     " & c.WindowsDirectory & vbCrLf & _
-                  "Program Version:       " & m_ApplicationVersion & IIf(clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.BasicLevel, " BASIC ", IIf(clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ProLevel, " PRO ", " PREMIER")) & " -- Exe Date: " & Files.GetFileLastWriteTime(App.GetAppPath() & "\" & New AssemblyInfo().AsmName & ".exe") & vbCrLf & _
+                  "Program Version:       " & m_ApplicationVersion & IIf(clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic, " BASIC ", IIf(clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro, " PRO ", " PREMIER")) & " -- Exe Date: " & Files.GetFileLastWriteTime(App.GetAppPath() & "\" & New AssemblyInfo().AsmName & ".exe") & vbCrLf & _
                   IIf(Me.MoreProgramDetails = "", "", "More Details (Program): " & Me.MoreProgramDetails & vbCrLf) & _
                   IIf(Me.MoreUserDetails = "", "", "More Details (User):" & vbCrLf & "*******************" & vbCrLf & vbCrLf & Me.MoreUserDetails & vbCrLf) & _
                   "----------------------------------------------------------------------------------" & vbCrLf

@@ -215,12 +215,12 @@ Partial Public Class ExcelImportForm
 
         ' Leads are offered only when the software level is not Realtor and the Leads feature is
         ' on. The Leads entry maps to tblABookRelatedCriteria.
-        If SoftwareLevel = eSoftwareLevel.Realtor Or CustomFeatures.Leads = "False" Then
+        If SoftwareLevel = eSoftwareLevel.eBasic Or CustomFeatures.Leads = "False" Then
             SRFieldsList = "Contacts,Properties"
-            SRIDList = eTables.tblAddressBook & "," & eTables.tblProperty
+            SRIDList = eTables.eContactTable & "," & eTables.ePropertyTable
         Else
             SRFieldsList = "Contacts,Properties,Leads"
-            SRIDList = eTables.tblAddressBook & "," & eTables.tblProperty & "," & eTables.tblABookRelatedCriteria
+            SRIDList = eTables.eContactTable & "," & eTables.ePropertyTable & "," & eTables.eABookRelatedCriteriaTable
         End If
 
         ' The ID and name lists are paired by position, so both must keep the same count and
@@ -312,7 +312,7 @@ Partial Public Class ExcelImportForm
 
                     ' Leads always use "do not import" for duplicates, and the user cannot change
                     ' it.
-                    If importtype = eTables.tblABookRelatedCriteria Then
+                    If importtype = eTables.eABookRelatedCriteriaTable Then
                         'Leads cannot be run with dupilicate settings
                         Me.optDuplicateDoNotImport.Checked = True
                         Me.optDuplicateDoNotImport.Enabled = False
@@ -323,19 +323,19 @@ Partial Public Class ExcelImportForm
                     End If
 
                     ' Below Professional level, both option groups stay hidden.
-                    If SoftwareLevel >= eSoftwareLevel.Professional Then
-                        If importtype = eTables.tblProperty Then
+                    If SoftwareLevel >= eSoftwareLevel.ePro Then
+                        If importtype = eTables.ePropertyTable Then
                             Me.gbPropertyProPlusOptions.Visible = True
                             Me.gbPropertyProPlusOptions.Left = 147
                         Else
                             Me.gbPropertyProPlusOptions.Visible = False
                         End If
 
-                        If importtype = eTables.tblAddressBook Then
+                        If importtype = eTables.eContactTable Then
                             Me.gbContactProPlusOptions.Visible = True
                             Me.lblContactProPlusOptions.Text = "Contacts should be imported as:"
                             Me.gbContactProPlusOptions.Left = 147
-                        ElseIf importtype = eTables.tblProperty And AreContactFieldsBeingImported() Then
+                        ElseIf importtype = eTables.ePropertyTable And AreContactFieldsBeingImported() Then
                             Me.lblContactProPlusOptions.Text = "Contacts (of Properties) should be:"
                             Me.gbPropertyProPlusOptions.Left = 16
                             Me.gbContactProPlusOptions.Left = 288

@@ -58,8 +58,8 @@ Partial Public Class ExcelImportForm
             TableUC = CLng(bt.ImportBatchTableUC_FK)
             ' Lead batches are redone through the Contacts table. The lead flag is passed
             ' separately from the batch's table text.
-            If TableUC = Enums.eTables.eLeads Then
-                TableUC = Enums.eTables.eContacts
+            If TableUC = Enums.eTables.eLeadsTable Then
+                TableUC = Enums.eTables.eContactTable
             End If
         End If
 
@@ -69,7 +69,7 @@ Partial Public Class ExcelImportForm
         Dim thecreateduserid As String
         ' Only contacts take the chosen user as creator, falling back to the current user when
         ' none is chosen. Every other table uses the current user.
-        If TableUC = Enums.eTables.eContacts Then
+        If TableUC = Enums.eTables.eContactTable Then
             thecreateduserid = specificUserID
             If thecreateduserid = "" Then
                 thecreateduserid = FenriLio.PublicVariables.CurrentUserID
@@ -81,7 +81,7 @@ Partial Public Class ExcelImportForm
         If procmode = eProcessingMode.eImporting Then
             ' The lead flag comes from the import type combo here. Val turns an empty salesperson
             ' selection into 0.
-            Me.objExcel.ImportFromExcel(TableUC, GetDupSetting(), GetQuickAddSetting(), GetUnmappedFieldsSetting(), Me.optHasColumnheaders.Checked, Me.txtBatchName.Text, thecreateduserid, Me.lblFileName.Text, Me.dtMapFields, FenriLio.PublicVariables.locations.Logs, FenriLio.PublicVariables.locations.SourceFiles, Me.dtExtraFields, IIf(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbImportType) = Enums.eTables.eLeads, True, False), Me.optContactPrivate.Checked, specificUserID, GetPropertyTypeBlankSetting(), GetPropertyTypeUnmatchedSetting(), Me.optPropertyPrivate.Checked, Val(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbSalesperson)), themapuc, ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.PromptToChooseLocation)
+            Me.objExcel.ImportFromExcel(TableUC, GetDupSetting(), GetQuickAddSetting(), GetUnmappedFieldsSetting(), Me.optHasColumnheaders.Checked, Me.txtBatchName.Text, thecreateduserid, Me.lblFileName.Text, Me.dtMapFields, FenriLio.PublicVariables.locations.Logs, FenriLio.PublicVariables.locations.SourceFiles, Me.dtExtraFields, IIf(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbImportType) = Enums.eTables.eLeadsTable, True, False), Me.optContactPrivate.Checked, specificUserID, GetPropertyTypeBlankSetting(), GetPropertyTypeUnmatchedSetting(), Me.optPropertyPrivate.Checked, Val(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbSalesperson)), themapuc, ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.PromptToChooseLocation)
         ElseIf procmode = eProcessingMode.eRedoingBatch Then
             Me.objExcel.ImportFromExcel(TableUC, GetDupSetting(), GetQuickAddSetting(), GetUnmappedFieldsSetting(), Me.optHasColumnheaders.Checked, Me.txtBatchName.Text, thecreateduserid, Me.lblFileName.Text, Me.dtMapFields, FenriLio.PublicVariables.locations.Logs, FenriLio.PublicVariables.locations.SourceFiles, Me.dtExtraFields, IIf(Me.txtImportedBatchTable.Text = "Leads", True, False), Me.optContactPrivate.Checked, specificUserID, GetPropertyTypeBlankSetting(), GetPropertyTypeUnmatchedSetting(), Me.optPropertyPrivate.Checked, Val(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbSalesperson)), themapuc, ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.PromptToChooseLocation)
         End If
@@ -170,9 +170,9 @@ Partial Public Class ExcelImportForm
         Me.txtImportedBatchTable.Text = GetTableText(Val(Me.bt.ImportBatchTableUC_FK))
         ' Imported records are listed only for contact and property batches.
         Select Case Val(Me.bt.ImportBatchTableUC_FK)
-            Case Enums.eTables.eContacts
+            Case Enums.eTables.eContactTable
                 TalneVio.Global.Functions.GridEx.FillGridExWithSql(Me.gexBatchImportedRecords, "SELECT AbookFileAs AS [File As], AbookFirstName AS [First Name], ABookLastName AS [Last Name], ABookCorpTitle AS Title, ABookCompanyName AS Company " & "FROM tblAddressBook WHERE ABookImportBatchUC_FK=" & r & " ORDER BY AbookFileAs", True, True, True, False, True, False, False, False, False)
-            Case Enums.eTables.eProperty
+            Case Enums.eTables.ePropertyTable
                 TalneVio.Global.Functions.GridEx.FillGridExWithSql(Me.gexBatchImportedRecords, "SELECT PropertyUC AS ID, PropertyFileAsName AS [File As], Coalesce(PropertyStreetNumber, '') + ' ' + Coalesce(PropertyStreetName, '') AS Address, PropertyCity AS City, PropertyState AS State, PropertyZip AS Zip " & "FROM tblProperty WHERE PropertyImportBatchUC_FK=" & r & " ORDER BY PropertyFileAsName", True, True, True, False, True, False, False, False, False)
 
         End Select
@@ -213,11 +213,11 @@ Partial Public Class ExcelImportForm
 
     Private Function GetTableText(ByVal i As Integer) As String
         Select Case i
-            Case Enums.eTables.eProperty
+            Case Enums.eTables.ePropertyTable
                 Return "Property"
-            Case Enums.eTables.eContacts
+            Case Enums.eTables.eContactTable
                 Return "Contacts"
-            Case Enums.eTables.eLeads
+            Case Enums.eTables.eLeadsTable
                 Return "Leads"
         End Select
     End Function
@@ -232,14 +232,14 @@ Partial Public Class ExcelImportForm
         Dim TableUC As Integer = GetImportTableType()
         fieldsOk = True
         Select Case TableUC
-            Case Enums.eTables.eContacts
+            Case Enums.eTables.eContactTable
                 ' Contacts need at least one name-like column mapped: first, last, company or
                 ' file-as.
                 If TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "First Name", -1, False, False) = False And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "Last Name", -1, False, False) = False And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "Company Name", -1, False, False) = False And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "File As Name", -1, False, False) = False Then
                     TalneVio.Global.MsgBoxes.StandardWarning("You must map at least one of the following fields: First Name, Last Name, Company Name, or File As Name.", "Required Fields Check")
                     fieldsOk = False
                 End If
-            Case Enums.eTables.eProperty
+            Case Enums.eTables.ePropertyTable
                 'Property Address
                 If Not (TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "Street Name", -1, False, False) And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "Street Number", -1, False, False)) And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "Address", -1, False, False) = False And TalneVio.Global.Functions.GridEx.FindInGridex(Me.gexMapFields, "TalneVio Field", "File As Name", -1, False, False) = False Then
                     TalneVio.Global.MsgBoxes.StandardWarning("You must map at least one of the following fields: Address, File As Name, or Street Number AND Street Name.", "Required Fields Check")

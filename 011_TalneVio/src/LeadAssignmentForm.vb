@@ -291,7 +291,7 @@ Public Class LeadAssignmentForm
                         myCount += 1
                         myLead.LeadUC = myDT.Rows(intIDX).Item("LeadUC")
                         If chkNoUser.Checked Then   'if not assigned to a user
-                            myLead.LeadAssignmentStatusUC = eLeadAssignmentStatuses.eUserUnassigned
+                            myLead.LeadAssignmentStatusUC = eLeadAssignmentStatuses.eUnassigned
                             myLead.LeadUserID_FK = ""
                         Else
                             myLead.LeadAssignmentStatusUC = eLeadAssignmentStatuses.eAssigned
@@ -304,7 +304,7 @@ Public Class LeadAssignmentForm
                         myNewLogEntry.LeadUC_FK = myLead.LeadUC
                         myNewLogEntry.ActionByUser = CurrentUserID
                         If chkNoUser.Checked Then
-                            myNewLogEntry.AssignmentDescriptionUC_FK = FenriLio.Enums.eLeadAssignmentStatuses.eUserUnassigned
+                            myNewLogEntry.AssignmentDescriptionUC_FK = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned
                             ' When unassigning to No User, the log records the user chosen in
                             ' cmbAssignTo as the previous owner.
                             myNewLogEntry.PreviousUser = GetComboSelectionValue(cmbAssignTo)

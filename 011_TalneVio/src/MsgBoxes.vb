@@ -140,11 +140,11 @@ Public Class MsgBoxes
     ''' </summary>
     Public Shared Sub FormIsReadOnly(type As Enums.eTables)
         Dim tablename As String
-        If (type = Enums.eTables.contact) Then
+        If (type = Enums.eTables.eContactTable) Then
             tablename = "contact"
-        ElseIf (type = Enums.eTables.[property]) Then
+        ElseIf (type = Enums.eTables.ePropertyTable]) Then
             tablename = "property"
-        ElseIf (type = Enums.eTables.transaction) Then
+        ElseIf (type = Enums.eTables.eDealTable) Then
             tablename = "transaction"
         End If
 

@@ -53,19 +53,19 @@ Public Class NotificationForm
         searchform.loading = True
 
         Select Case searchform.mode
-            Case Enums.eNotificationTypes.DealApproved
+            Case Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers
                 searchform.lblTitle.Text = "The following deal(s) have been approved."
-            Case Enums.eNotificationTypes.DealReadyForApproval
+            Case Enums.eNotificationTypes.eDealWaitingApproval
                 searchform.lblTitle.Text = "The following deal(s) are in need of approval."
-            Case Enums.eNotificationTypes.ApprovalGrantedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenApproved
                 searchform.lblTitle.Text = "Your deal(s) have been approved."
-            Case Enums.eNotificationTypes.ApprovalRejectedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenRejected
                 searchform.lblTitle.Text = "Your deal(s) have been rejected."
-            Case Enums.eNotificationTypes.MyDealRevised
+            Case Enums.eNotificationTypes.eYourDealWasSentBack
                 searchform.lblTitle.Text = "Your deal(s) have been sent back and are pending approval."
-            Case Enums.eNotificationTypes.BidAdded
+            Case Enums.eNotificationTypes.eNewBidAmountWasEntered
                 searchform.lblTitle.Text = "Your deal(s) have new bid amounts entered"
-            Case Enums.eNotificationTypes.BidChanged
+            Case Enums.eNotificationTypes.eBidAmountWasChanged
                 searchform.lblTitle.Text = "Your deal(s) bid amount was changed"
         End Select
 
@@ -154,7 +154,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications " & _
-                            "WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.DealApproved, Integer) & " " & _
+                            "WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers, Integer) & " " & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                             ") N  " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -199,7 +199,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications " & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.DealReadyForApproval, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eDealWaitingApproval, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                             ") N  " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -242,7 +242,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications" & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.ApprovalGrantedForMyDeal, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eYourDealHasBeenApproved, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                           ") N   " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -285,7 +285,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications" & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.ApprovalRejectedForMyDeal, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eYourDealHasBeenRejected, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                           ") N   " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -328,7 +328,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications" & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.MyDealRevised, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eYourDealWasSentBack, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                           ") N   " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -371,7 +371,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications" & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.BidAdded, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eNewBidAmountWasEntered, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                           ") N   " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -414,7 +414,7 @@ Public Class NotificationForm
                 "LEFT JOIN tblNeighborhood NBH ON NBH.NeighborhoodUC=P.PropertyNeighborhoodUC_FK) " & _
                 "INNER JOIN (SELECT * " & _
                             "FROM tblNotifications" & _
-                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.BidChanged, Integer) & _
+                            " WHERE NotificationReceiverABookUC_FK=" & CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode & " AND NotificationTypeUC_FK=" & CType(Enums.eNotificationTypes.eBidAmountWasChanged, Integer) & _
                                 " AND NotificationDueDate<= '" & Functions.Dates.GetNow("") & "' " & _
                           ") N   " & _
                 "ON D.DealUC=N.NotificationRecordUC_FK "
@@ -429,7 +429,7 @@ Public Class NotificationForm
         [Global].Functions.Display.CenterForm(Me)
 
         Select Case mode
-            Case Enums.eNotificationTypes.BidAdded, Enums.eNotificationTypes.BidChanged
+            Case Enums.eNotificationTypes.eNewBidAmountWasEntered, Enums.eNotificationTypes.eBidAmountWasChanged
                 ' Settings are stored as text, so only the string "True" turns emails on. The two
                 ' bid modes follow the bid email setting; every other mode follows the approval
                 ' email setting.
@@ -455,7 +455,7 @@ Public Class NotificationForm
     ''' </summary>
     Private Sub ShowHideBasedOnMode()
         Select Case mode
-            Case Enums.eNotificationTypes.DealApproved 'admin approved deal
+            Case Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers 'admin approved deal
                 ' DealApproved uses a 256-pixel form, against 352 in the other modes. The notes
                 ' caption starts at y 230, so little or none of the notes area shows in this mode.
                 Me.Height = 256
@@ -464,34 +464,34 @@ Public Class NotificationForm
                 If ZallaLix.Global.PublicVariables.AdminSettings.DealStatusAndApprovalSettings.ShowSetup = "True" Then
                     cmdOpenSetup.Visible = True
                 End If
-            Case Enums.eNotificationTypes.DealReadyForApproval 'new deal needing approval
+            Case Enums.eNotificationTypes.eDealWaitingApproval 'new deal needing approval
                 Me.Height = 352
                 cmdApprove.Visible = True
                 cmdAddToMyDeals.Visible = False
                 If ZallaLix.Global.PublicVariables.AdminSettings.DealStatusAndApprovalSettings.ShowSetup = "True" Then
                     cmdOpenSetup.Visible = True
                 End If
-            Case Enums.eNotificationTypes.ApprovalGrantedForMyDeal  'my deal was approved
+            Case Enums.eNotificationTypes.eYourDealHasBeenApproved  'my deal was approved
                 Me.Height = 352
                 cmdApprove.Visible = False
                 cmdAddToMyDeals.Visible = False
                 cmdOpenSetup.Visible = False
-            Case Enums.eNotificationTypes.ApprovalRejectedForMyDeal 'my deal was rejected
+            Case Enums.eNotificationTypes.eYourDealHasBeenRejected 'my deal was rejected
                 Me.Height = 352
                 cmdApprove.Visible = False
                 cmdAddToMyDeals.Visible = False
                 cmdOpenSetup.Visible = False
-            Case Enums.eNotificationTypes.MyDealRevised 'my deal was sent back
+            Case Enums.eNotificationTypes.eYourDealWasSentBack 'my deal was sent back
                 Me.Height = 352
                 cmdApprove.Visible = False
                 cmdAddToMyDeals.Visible = False
                 cmdOpenSetup.Visible = False
-            Case Enums.eNotificationTypes.BidChanged
+            Case Enums.eNotificationTypes.eBidAmountWasChanged
                 Me.Height = 352
                 cmdApprove.Visible = False
                 cmdAddToMyDeals.Visible = False
                 cmdOpenSetup.Visible = False
-            Case Enums.eNotificationTypes.BidAdded
+            Case Enums.eNotificationTypes.eNewBidAmountWasEntered
                 Me.Height = 352
                 cmdApprove.Visible = False
                 cmdAddToMyDeals.Visible = False
@@ -565,7 +565,7 @@ Public Class NotificationForm
                             TransactionForm.OpenForm(CType(dtDeals.Rows(x)("Hidden1"), Long), False)
                             ' Opening a deal dismisses its notification only in DealApproved mode;
                             ' in other modes it stays listed.
-                            If mode = Enums.eNotificationTypes.DealApproved Then
+                            If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers Then
                                 dsn.DismissNotification(CType(dtDeals.Rows(x)("Hidden") & "", Long))
                             End If
                         End If
@@ -576,7 +576,7 @@ Public Class NotificationForm
                 For x = 0 To dtDeals.Rows.Count - 1
                     If dtDeals.Rows(x)(0) = True Then
                         TransactionForm.OpenForm(CType(dtDeals.Rows(x)("Hidden1"), Long), False)
-                        If mode = Enums.eNotificationTypes.DealApproved Then
+                        If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers Then
                             dsn.DismissNotification(CType(dtDeals.Rows(x)("Hidden") & "", Long))
                         End If
                     End If
@@ -584,7 +584,7 @@ Public Class NotificationForm
             End If
         Else
             TransactionForm.OpenForm(CType([Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden1", True, True), Long), False)
-            If mode = Enums.eNotificationTypes.DealApproved Then
+            If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers Then
                 dsn.DismissNotification(CType([Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden", True, True), Long))
             End If
         End If
@@ -703,7 +703,7 @@ Public Class NotificationForm
                                 success = OpenSetup(dealuc)
                             End If
 
-                            If mode = Enums.eNotificationTypes.DealApproved And success = True Then
+                            If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers And success = True Then
                                 dsn.DismissNotification(CType(dtDeals.Rows(x)("Hidden") & "", Long))
                             End If
                         End If
@@ -719,7 +719,7 @@ Public Class NotificationForm
                             success = OpenSetup(dealuc)
                         End If
 
-                        If mode = Enums.eNotificationTypes.DealApproved And success = True Then
+                        If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers And success = True Then
                             dsn.DismissNotification(CType(dtDeals.Rows(x)("Hidden") & "", Long))
                         End If
                     End If
@@ -729,7 +729,7 @@ Public Class NotificationForm
             If Not IsDBNull([Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden1", True, True)) Then
                 Dim dealuc As Long = CType([Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden1", True, True), Long)
                 success = OpenSetup(dealuc)
-                If mode = Enums.eNotificationTypes.DealApproved And success = True Then
+                If mode = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers And success = True Then
                     dsn.DismissNotification(CType([Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden", True, True), Long))
                 End If
             End If
@@ -806,7 +806,7 @@ Public Class NotificationForm
         existingrelationship = dlDSN.GetUserDealRelationship(dealuc, CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode)
         ' A user is added only when no relationship with the deal exists yet, so adding the same
         ' deal twice adds nothing the second time.
-        If existingrelationship = Enums.eUserDealPropertyRelationships.None Then
+        If existingrelationship = Enums.eUserDealPropertyRelationships.eNotRelated Then
             xDealRelatedSalespeople.DealRelatedSalespeopleABookUniqueCode_FK = CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode
             xDealRelatedSalespeople.DealRelatedSalespeopleDealUC_FK = dealuc
             ' Saved as watcher only, so SendNotifications skips this user.
@@ -884,7 +884,7 @@ Public Class NotificationForm
 
         With xDealApproval
             .DealApprovalDealUC_FK = dealuc
-            .DealApprovalStatusUC_FK = CInt(Enums.eDealStatus.Approved)
+            .DealApprovalStatusUC_FK = CInt(Enums.eApprovalStatus.eApp)
             .DealApprovalABookUC_FK = CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode
             .DealApprovalDateTime = Functions.Dates.GetNow("")
         End With
@@ -892,7 +892,7 @@ Public Class NotificationForm
         If dlDSN.SaveDealApprovalHistory(xDealApproval) Then
             'ALSO CHANGE THE APPROVAL STATUS WITHIN THE DEAL RECORD
             xDeal = bDeal.GetDeal(CType(dealuc, Long))
-            xDeal.ApprovalStatus = CInt(Enums.eDealStatus.Approved)
+            xDeal.ApprovalStatus = CInt(Enums.eApprovalStatus.eApp)
             bDeal.SaveDeal(xDeal)
         End If
         ' Runs whether or not the history save succeeded.
@@ -915,24 +915,24 @@ Public Class NotificationForm
         'send notifications to the deal-related users.
         Dim reluserarr() As String = Split([Global].Functions.Data.GetCommaSeparatedStringFromDataTable(reldt, "DealRelatedSalespeopleABookUniqueCode_FK", False, "", False, ",", False), ",")
         For x = 0 To UBound(reluserarr)
-            CreateNotification(Enums.eNotificationTypes.ApprovalGrantedForMyDeal, CType(reluserarr(x), Long), dealuc)
+            CreateNotification(Enums.eNotificationTypes.eYourDealHasBeenApproved, CType(reluserarr(x), Long), dealuc)
         Next
 
         'send emails to the deal-related users.
         If sendingemails Then
-            SendEmails(Enums.eNotificationTypes.ApprovalGrantedForMyDeal, CType(dealuc, String), [Global].Functions.Data.GetCommaSeparatedStringFromDataTable(reldt, "DealRelatedSalespeopleABookUniqueCode_FK", False, "", False, ",", False))
+            SendEmails(Enums.eNotificationTypes.eYourDealHasBeenApproved, CType(dealuc, String), [Global].Functions.Data.GetCommaSeparatedStringFromDataTable(reldt, "DealRelatedSalespeopleABookUniqueCode_FK", False, "", False, ",", False))
         End If
 
         'if user did not select cancel on the select users to receive notification form...
         If emailcanceled = False Then
             'send notifications to the new users
             For x = 0 To UBound(usersArr)
-                CreateNotification(Enums.eNotificationTypes.DealApproved, CType(usersArr(x), Long), dealuc) 'new
+                CreateNotification(Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers, CType(usersArr(x), Long), dealuc) 'new
             Next
 
             'send emails to the new users
             If usersArr.GetLength(0) > 0 AndAlso sendingemails Then
-                SendEmails(Enums.eNotificationTypes.DealApproved, CType(dealuc, String), Join(usersArr, ","))
+                SendEmails(Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers, CType(dealuc, String), Join(usersArr, ","))
             End If
         End If
     End Sub
@@ -1048,11 +1048,11 @@ Public Class NotificationForm
             destinaddress = Mid(destinaddress, 1, Len(destinaddress) - 1)
         End If
 
-        If emailtype = Enums.eNotificationTypes.ApprovalGrantedForMyDeal Then
+        If emailtype = Enums.eNotificationTypes.eYourDealHasBeenApproved Then
             emailbody = "Your deal has been approved."
             emailbody = emailbody & vbNewLine & vbNewLine & "PROPERTY INFO" & vbNewLine & "*************" & vbNewLine & vbNewLine & msgcontent
             sendresult = [Global].Functions.Emails.SendSystemNotificationEmail(ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings, emailbody, destinaddress, subject, "", "", "", "", "", "", True)
-        ElseIf emailtype = Enums.eNotificationTypes.DealApproved Then
+        ElseIf emailtype = Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers Then
             emailbody = "A new property listing has been added to TalneVio: " & vbCrLf & vbCrLf & "PROPERTY INFO" & vbNewLine & "*************" & vbNewLine & vbNewLine & msgcontent & vbCrLf & vbCrLf & "To view additional details please log in to TalneVio."
             sendresult = [Global].Functions.Emails.SendSystemNotificationEmail(ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings, emailbody, destinaddress, subject, "", "", "", "", "", "", True)
         End If
@@ -1074,13 +1074,13 @@ Public Class NotificationForm
         ' 1042)".
         Dim propstr As String = propname & IIf(filenum <> "", " (File #: " & filenum & ")", "")
         Select Case stat
-            Case Enums.eNotificationTypes.MyDealRevised
+            Case Enums.eNotificationTypes.eYourDealWasSentBack
                 subject = "SentBack: " & propstr
-            Case Enums.eNotificationTypes.ApprovalGrantedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenApproved
                 subject = "Approval Granted For: " & propstr
-            Case Enums.eNotificationTypes.ApprovalRejectedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenRejected
                 subject = "Rejection of Transaction: " & propstr
-            Case Enums.eNotificationTypes.DealApproved
+            Case Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers
                 subject = "New Property Listing: " & propstr
         End Select
         Return subject
@@ -1111,7 +1111,7 @@ Public Class NotificationForm
             .NotificationTypeUC_FK = CType(notificationtype, Integer)
             ' Due immediately, so the receiver's load query includes it at once.
             .NotificationDueDate = Functions.Dates.GetNow("")
-            .NotificationTableUC_FK = CType(Enums.eNotificationTableTypes.Deal, Integer)
+            .NotificationTableUC_FK = CType(FenriLio.Enums.eTables.eDealTable, Integer)
             .NotificationRecordUC_FK = dealuc
             .NotificationDateTimeEntered = Functions.Dates.GetNow("")
         End With
@@ -1156,19 +1156,19 @@ Public Class NotificationForm
     Private Function LoadDeals() As Boolean
         Dim returnval As Boolean = True
         Select Case mode
-            Case Enums.eNotificationTypes.DealApproved
+            Case Enums.eNotificationTypes.eApprovedDealOpentoAllBrokers
                 LoadAllApprovedDeals()
-            Case Enums.eNotificationTypes.DealReadyForApproval
+            Case Enums.eNotificationTypes.eDealWaitingApproval
                 LoadDealsWaitingApproval()
-            Case Enums.eNotificationTypes.ApprovalGrantedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenApproved
                 LoadMyApprovedDeals()
-            Case Enums.eNotificationTypes.ApprovalRejectedForMyDeal
+            Case Enums.eNotificationTypes.eYourDealHasBeenRejected
                 LoadMyRejectedDeals()
-            Case Enums.eNotificationTypes.MyDealRevised
+            Case Enums.eNotificationTypes.eYourDealWasSentBack
                 LoadMySentBackDeals()
-            Case Enums.eNotificationTypes.BidAdded
+            Case Enums.eNotificationTypes.eNewBidAmountWasEntered
                 LoadMyNewBidDeals()
-            Case Enums.eNotificationTypes.BidChanged
+            Case Enums.eNotificationTypes.eBidAmountWasChanged
                 LoadMyChangedBidDeals()
         End Select
         ' Editing has to be on for the checkbox column to work; EditingCell cancels it for all

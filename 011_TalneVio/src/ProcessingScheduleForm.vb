@@ -43,12 +43,12 @@ Public Class ProcessingScheduleForm
             curDealProcSchedForm.DealType = DealType
             curDealProcSchedForm.activatecheckbox = activatecheckbox
             Select Case curDealProcSchedForm.DealType
-                Case FenriLio.Enums.eDealTypes.Listing
-                    curDealProcSchedForm.DealTableType = eTables.Listing
-                Case FenriLio.Enums.eDealTypes.Contract
-                    curDealProcSchedForm.DealTableType = eTables.Contract
-                Case FenriLio.Enums.eDealTypes.Closing
-                    curDealProcSchedForm.DealTableType = eTables.Closing
+                Case FenriLio.Enums.eDealTypes.eBrokerageDeal
+                    curDealProcSchedForm.DealTableType = eTables.eListingsTable
+                Case FenriLio.Enums.eDealTypes.eFinancingDeal
+                    curDealProcSchedForm.DealTableType = eTables.eContractTable
+                Case FenriLio.Enums.eDealTypes.eLeasingDeal
+                    curDealProcSchedForm.DealTableType = eTables.eClosingTable
             End Select
             If ActionFlag Then
                 curDealProcSchedForm.Text = "Action Plan"
@@ -426,7 +426,7 @@ Public Class ProcessingScheduleForm
             If e.Column.Key = "Contact" Then
                 tempvalue = Trim(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(Me.gexProcSchedule, e.Column.Key))
                 If Not IsNumeric(tempvalue) And tempvalue <> "" Then
-                    contactname = TalneVio.Global.Functions.Contact.QuickAddContact(tempvalue, eABookClassTypes.Client, eABookEntityTypes.Person)
+                    contactname = TalneVio.Global.Functions.Contact.QuickAddContact(tempvalue, eABookClassTypes.Client, eABookEntityTypes.eIndividual)
                     RefreshContactList()
                     Me.gexProcSchedule.Refresh()
                     TalneVio.Global.Functions.GridEx.SetSelectedCellValue(Me.gexProcSchedule, e.Column.Key, contactname)

@@ -40,7 +40,7 @@ Public Class PropertiesFolder
         ' Deal approval only applies above software level R. There, when unapproved deals are
         ' hidden, canApprove follows the main form's show-unapproved switch. In every other case
         ' it is True.
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.R Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             ' The setting is compared with the exact string "True". Any other text, including
             ' "true", counts as not hiding.
             If ZallaLix.Global.PublicVariables.AdminSettings.DealStatusAndApprovalSettings.HideUnapprovedDeals = "True" Then
@@ -62,7 +62,7 @@ Public Class PropertiesFolder
         ' levels the grid is bound to an empty set.
         DataProvider = New TalneVioDataSet
 
-        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.R Then
+        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             DataProvider.Merge(oDAL.GetPropertyListByClass(CInt(Me.mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
                 ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
                  False, FenriLio.PublicVariables.IdsForAllContactsLists, _

@@ -28,15 +28,15 @@ Partial Public Class PropertyDealSearchForm
         ' keep tab 1 and lenders keep tab 3. eNone, the default, and any other profile leave
         ' all four tabs visible.
         Select Case profiletype
-            Case FenriLio.Enums.eABookProfileTypes.eBuyers, FenriLio.Enums.eABookProfileTypes.eSellers
+            Case FenriLio.Enums.eABookProfileTypes.eBuyer, FenriLio.Enums.eABookProfileTypes.eBuyer
                 frm.tabDealCriteria.TabPages.Item(0).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(1).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(3).TabVisible = False
-            Case FenriLio.Enums.eABookProfileTypes.eLandlords
+            Case FenriLio.Enums.eABookProfileTypes.eTenant
                 frm.tabDealCriteria.TabPages.Item(0).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(2).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(3).TabVisible = False
-            Case FenriLio.Enums.eABookProfileTypes.eLenders
+            Case FenriLio.Enums.eABookProfileTypes.eLender
                 frm.tabDealCriteria.TabPages.Item(0).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(1).TabVisible = False
                 frm.tabDealCriteria.TabPages.Item(2).TabVisible = False

@@ -40,9 +40,9 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         Dim ciConjuctionOperator As eConjuctionOperator
 
         If optMatchAllCriteria.Checked = True Then
-            ciConjuctionOperator = eConjuctionOperator.eAnd
+            ciConjuctionOperator = eConjuctionOperator.AndOP
         ElseIf optMatchAnyCriteria.Checked = True Then
-            ciConjuctionOperator = eConjuctionOperator.eOr
+            ciConjuctionOperator = eConjuctionOperator.OrOP
         End If
 
         Dim strWhereClause As String = ""
@@ -107,10 +107,10 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         ' total sq ft from, total sq ft to
         strTempWhere1 = ""
         If Val(txtSqFtFrom.Value & "") <> 0 Then
-            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertySqFeet>=" & txtSqFtFrom.Value, eConjuctionOperator.eAnd)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertySqFeet>=" & txtSqFtFrom.Value, eConjuctionOperator.AndOP)
         End If
         If Val(txtSqFtTo.Value & "") <> 0 Then
-            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertySqFeet<=" & txtSqFtTo.Value, eConjuctionOperator.eAnd)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertySqFeet<=" & txtSqFtTo.Value, eConjuctionOperator.AndOP)
         End If
         If strTempWhere1 <> "" Then
             strPropertyWhere = AddToWhere(strPropertyWhere, strTempWhere1, ciConjuctionOperator)
@@ -119,10 +119,10 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         ' total # of units from, total # of units to
         strTempWhere1 = ""
         If Val(txtTotalUnitsFrom.Value & "") <> 0 Then
-            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyNumberTotalUnits>=" & txtTotalUnitsFrom.Value, eConjuctionOperator.eAnd)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyNumberTotalUnits>=" & txtTotalUnitsFrom.Value, eConjuctionOperator.AndOP)
         End If
         If Val(txtTotalUnitsTo.Value & "") <> 0 Then
-            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyNumberTotalUnits<=" & txtTotalUnitsTo.Value, eConjuctionOperator.eAnd)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyNumberTotalUnits<=" & txtTotalUnitsTo.Value, eConjuctionOperator.AndOP)
         End If
         If strTempWhere1 <> "" Then
             strPropertyWhere = AddToWhere(strPropertyWhere, strTempWhere1, ciConjuctionOperator)
@@ -187,7 +187,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         ' Add Brokerage specific fields to the query (contact) or deal specific to the transactions search
         Select Case tabDealCriteria.SelectedIndex
             Case 2
-                eDealType = eDealTypes.eBrokerage
+                eDealType = eDealTypes.eBrokerageDeal
 
                 ' Add the field clauses
                 contactwhereclause = contactwhereclause & IIf(contactwhereclause = "", "", ", ") & "DB.DealBrokerageAskingPrice AS [Asking Price], S.StatusDescription AS Status, DB.DealBrokerageDateTimeEntered as [Transaction Entered]"
@@ -211,7 +211,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 strReturnMessage = "Brokerage Deal(s) Found"
 
             Case 1
-                eDealType = eDealTypes.eFinancing
+                eDealType = eDealTypes.eFinancingDeal
 
                 ' Add the field clauses
                 contactwhereclause = contactwhereclause & IIf(contactwhereclause = "", "", ", ") & "DF.DealFinancingLoanAmount AS [Loan Amount], LT.LoanTypeDescription AS [Loan Type], S.StatusDescription AS Status, DF.DealFinancingDateTimeEntered as [Transaction Entered]"
@@ -241,7 +241,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 strReturnMessage = "Financing Deal(s) Found"
 
             Case 3
-                eDealType = eDealTypes.eLeasing
+                eDealType = eDealTypes.eLeasingDeal
 
                 ' Add the field clauses
                 contactwhereclause = contactwhereclause & IIf(contactwhereclause = "", "", ", ") & "DL.DealLeasingPriceMonthly AS [Monthly Rent], DL.DealLeasingPricePSF AS [Rent Per Sq Ft], DL.DealLeasingAvailability AS [Available Date], S.StatusDescription AS Status, DL.DealLeasingDateTimeEntered as [Transaction Entered]"
@@ -303,7 +303,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         End If
         If CustomSearch1.WhereClause <> "" Then
             ' Add custom where criteria
-            strPropertyWhere = AddToWhere(strPropertyWhere, CustomSearch1.WhereClause, eConjuctionOperator.eAnd)
+            strPropertyWhere = AddToWhere(strPropertyWhere, CustomSearch1.WhereClause, eConjuctionOperator.AndOP)
         End If
 
         If tabDealCriteria.SelectedIndex > 0 Then
@@ -314,8 +314,8 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
             If Trim(txtStatus.Text) <> "" Then
                 ' Status code OR description
                 strTempWhere1 = ""
-                strTempWhere1 = AddToW(strTempWhere1, "S.StatusCode", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.eOr)
-                strTempWhere1 = AddToW(strTempWhere1, "S.StatusDescription", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.eOr)
+                strTempWhere1 = AddToW(strTempWhere1, "S.StatusCode", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.OrOP)
+                strTempWhere1 = AddToW(strTempWhere1, "S.StatusDescription", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.OrOP)
                 If strTempWhere1 <> "" Then
                     strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
@@ -331,7 +331,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
             End If
             If CustomSearch2.WhereClause <> "" Then
                 ' Add custom where criteria
-                strFinancingDealWhere = AddToWhere(strFinancingDealWhere, CustomSearch2.WhereClause, eConjuctionOperator.eAnd)
+                strFinancingDealWhere = AddToWhere(strFinancingDealWhere, CustomSearch2.WhereClause, eConjuctionOperator.AndOP)
             End If
         End If
 

@@ -153,7 +153,7 @@ Public Class PropertyList
             gexResults.RootTable.Columns("City").Width = 100
             gexResults.RootTable.Columns("Zip").Width = 75
             gexResults.RootTable.Columns("Property Type").Width = 150
-        ElseIf Archive And ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.EstateValue Then
+        ElseIf Archive And ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.eBasic Then
             gexResults.RootTable.Columns("File Number").Visible = False
 
         End If
@@ -330,7 +330,7 @@ Public Class PropertyList
                 PropertyForm.OpenForm(propertyuc)
             End If
         ElseIf Archive Then
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.EstateValue Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.eBasic Then
                 Dim propertyuc As Long = Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexResults, "Hidden_PropertyUC", True, True) & "")
                 If propertyuc <> 0 Then
                     PropertyForm.OpenForm(propertyuc)

@@ -631,7 +631,7 @@ Public Class SecurityRightsForm
 
         If MsgboxResult = vbYes Then
             'need to check if this group has been used
-            If TalneVio.Global.Functions.Misc.CheckIfInUse(FenriLio.Enums.eTables.SecurityGroups, txtSecurityLevel.Text) = True Then
+            If TalneVio.Global.Functions.Misc.CheckIfInUse(FenriLio.Enums.eTables.eUserSecurityGroupsTable, txtSecurityLevel.Text) = True Then
                 TalneVio.Global.MsgBoxes.StandardError("This security group is in use.  Cannot delete!", "Can Not Delete")
                 Exit Sub
             Else
@@ -1007,7 +1007,7 @@ Public Class SecurityRightsForm
         Dim M As MsgBoxResult
         Dim dtTemp As New DataTable
 
-        For Tables = FenriLio.Enums.eTables.Transactions To FenriLio.Enums.eTables.Dummy8
+        For Tables = FenriLio.Enums.eTables.eDealTable To FenriLio.Enums.eTables.eImportBatchRelatedTeamTable
             If TalneVio.Global.Functions.Misc.CheckIfInUse(Tables, mTeamUC) = True Then
                 TalneVio.Global.MsgBoxes.StandardError("Data belonging to this team has already been saved.  This team can not be deleted.", "Can Not Delete")
                 Exit Sub

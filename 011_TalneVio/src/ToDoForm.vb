@@ -838,7 +838,7 @@ Public Class ToDoForm
 
     Private Sub ToDoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The Users command is hidden at the SoloTalneVio level.
-        If SoftwareLevel = eSoftwareLevel.SoloTalneVio Then
+        If SoftwareLevel = eSoftwareLevel.eBasic Then
             cmdUsers.Visible = Janus.Windows.UI.InheritableBoolean.[False]
         Else
             cmdUsers.Visible = Janus.Windows.UI.InheritableBoolean.[True]

@@ -245,7 +245,7 @@ Partial Public Class TransFinanceDetailsControl
             s = Trim(CType(Me.cmbBank, SRCustomControls.SRUIComboBox).Text)
             If s <> "" Then
                 Dim i As Long
-                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eComp, FenriLio.Enums.eABookEntityTypes.eBusiness)
+                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eComp, FenriLio.Enums.eABookEntityTypes.eCompany)
                 ' All contact combos are reloaded so the new contact is in the list before it is
                 ' selected by its new UC.
                 PopulateContactCombos()

@@ -201,7 +201,7 @@ Partial Public Class TransFinanceDetailsControl
                                " FROM (tblNotes " & _
                                " INNER JOIN tblUserSecurity ON tblNotes.NoteWhoEnteredUserLogin_FK=tblUserSecurity.UserID) " & _
                                " INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK=tblAddressBook.ABookUniqueCode " & _
-                               " WHERE NoteTableUC_FK =" & FenriLio.Enums.eTables.DealFinancingQuotes & _
+                               " WHERE NoteTableUC_FK =" & FenriLio.Enums.eTables.eQuoteTable & _
                                " AND NoteRecordUC_FK = " & quoteuc & _
                                " ORDER BY NoteDateTimeEntered DESC "
 
@@ -298,7 +298,7 @@ Partial Public Class TransFinanceDetailsControl
         note = BLnote.GetNote(NoteUC)
         note.Note = txtNotes.Text
         note.NoteRecordUC_FK = CStr(quoteuc) 'Setup the RecordUC_FK with a key from another table.
-        note.NoteTableUC_FK = CStr(FenriLio.Enums.eTables.DealFinancingQuotes)
+        note.NoteTableUC_FK = CStr(FenriLio.Enums.eTables.eQuoteTable)
 
         Return note
     End Function
@@ -483,7 +483,7 @@ Partial Public Class TransFinanceDetailsControl
 
     Private Sub RefreshCustomAttributes()
         Dim dummyarray() As String = Split("", " ", -1, CompareMethod.Binary)
-        fvCustomAttributes.SetupNewControl(FenriLio.Enums.eTables.DealFinancingQuotes, CType(mDealFinancingQuoteInfo.DealFinancingQuoteUC, Long), dummyarray, mDealFinancingQuoteInfo.CustomAttributeCollection)
+        fvCustomAttributes.SetupNewControl(FenriLio.Enums.eTables.eQuoteTable, CType(mDealFinancingQuoteInfo.DealFinancingQuoteUC, Long), dummyarray, mDealFinancingQuoteInfo.CustomAttributeCollection)
     End Sub
     Private Sub FillCustomAttributeCollectionObject()
         fvCustomAttributes.FillCustomAttributeCollectionObject(Nothing)

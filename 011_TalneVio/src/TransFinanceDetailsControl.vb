@@ -69,13 +69,13 @@ Partial Public Class TransFinanceDetailsControl
         objABook = New SRBLAddressBook
         ' Stays False until every field of the quote has been loaded.
         initializationDone = False
-        DocQuotesControl.SetupNewControl(eTables.tblQuote, quoteuc, eDocumentTypes.Quote, "Quote")
+        DocQuotesControl.SetupNewControl(eTables.eQuoteTable, quoteuc, eDocumentTypes.eDocument, "Quote")
         DocQuotesControl.RefreshGridEx()
 
         ' The commission tab is shown and filled only when the user may view this quote's
         ' commission. Otherwise it is hidden and left unfilled.
-        If objComm.DoesUserHaveRightToViewThisCommission(CurrentUserID, GetGeneralDealFromSpecificDeal(mspecificuc, 1), CInt(eTables.tblQuote), CInt(quoteuc), GetUCsForAssortedLists(CType(CurrentUserContactInfo, clsAddressBook).UniqueCode, False, True, True)) Then
-            CommishControl.FillCommissionControl(eTables.tblQuote, CInt(quoteuc))
+        If objComm.DoesUserHaveRightToViewThisCommission(CurrentUserID, GetGeneralDealFromSpecificDeal(mspecificuc, 1), CInt(eTables.eQuoteTable), CInt(quoteuc), GetUCsForAssortedLists(CType(CurrentUserContactInfo, clsAddressBook).UniqueCode, False, True, True)) Then
+            CommishControl.FillCommissionControl(eTables.eQuoteTable, CInt(quoteuc))
             tabQuotes.TabPages(7).TabVisible = True
         Else
             tabQuotes.TabPages(7).TabVisible = False

@@ -65,7 +65,7 @@ Partial Public Class TransLeaseDetailsControl
         ' branch, or inside Clearfields for a new offer, so both paths finish True.
         initializationDone = False
         'documents
-        Me.OfferDocControl.SetupNewControl(Enums.eTables.tblDealLeasingOffer, OfferUC, Enums.eDocumentTypes.Offer, "Offer")
+        Me.OfferDocControl.SetupNewControl(Enums.eTables.eLeaseTable, OfferUC, Enums.eDocumentTypes.eDocument, "Offer")
         Me.OfferDocControl.RefreshGridEx()
 
         'commisions
@@ -77,7 +77,7 @@ Partial Public Class TransLeaseDetailsControl
         If blnUserdDoesHaveRightToViewThisCommission = True Then
 
 
-            Me.CommishControl.FillCommissionControl(Enums.eTables.tblDealLeasingOffer, OfferUC)
+            Me.CommishControl.FillCommissionControl(Enums.eTables.eLeaseTable, OfferUC)
             Me.tabOffers.TabPages(6).TabVisible = True
         Else
             Me.tabOffers.TabPages(6).TabVisible = False
@@ -338,7 +338,7 @@ Partial Public Class TransLeaseDetailsControl
                  " FROM (tblNotes " & _
                  " INNER JOIN tblUserSecurity ON tblNotes.NoteWhoEnteredUserLogin_FK=tblUserSecurity.UserID)" & _
                  " INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK=tblAddressBook.ABookUniqueCode " & _
-                 " WHERE NoteTableUC_FK = " & Enums.eTables.tblDealLeasingOffer & _
+                 " WHERE NoteTableUC_FK = " & Enums.eTables.eLeaseTable & _
                  " AND NoteRecordUC_FK = " & offerUC & _
                  " ORDER BY NoteDateTimeEntered DESC "
 
@@ -579,7 +579,7 @@ Partial Public Class TransLeaseDetailsControl
 
         mNotesInfo.NoteRecordUC_FK = offeruc
 
-        mNotesInfo.NoteTableUC_FK = Enums.eTables.tblDealLeasingOffer
+        mNotesInfo.NoteTableUC_FK = Enums.eTables.eLeaseTable
 
         Return mNotesInfo
     End Function

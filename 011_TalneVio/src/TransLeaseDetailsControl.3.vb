@@ -104,7 +104,7 @@ Partial Public Class TransLeaseDetailsControl
 
                 ContactInfo = objAddressBook.GetContactInfo(companyUc)
 
-                FaxCoverSheet.OpenToPrint(eTables.ePropertyOffersLeasing, ContactInfo)
+                FaxCoverSheet.OpenToPrint(eTables.eLeaseTable, ContactInfo)
 
             End If
 
@@ -459,7 +459,7 @@ Partial Public Class TransLeaseDetailsControl
 
                 ContactInfo = objAddressBook.GetContactInfo(companyUc)
 
-                FaxCoverSheet.OpenToPrint(eTables.ePropertyOffersLeasing, ContactInfo)
+                FaxCoverSheet.OpenToPrint(eTables.eLeaseTable, ContactInfo)
 
             End If
 
@@ -489,7 +489,7 @@ Partial Public Class TransLeaseDetailsControl
 
                 ContactInfo = objAddressBook.GetContactInfo(companyUc)
 
-                FaxCoverSheet.OpenToPrint(eTables.ePropertyOffersLeasing, ContactInfo)
+                FaxCoverSheet.OpenToPrint(eTables.eLeaseTable, ContactInfo)
 
 
             End If
@@ -740,7 +740,7 @@ Partial Public Class TransLeaseDetailsControl
     Private Sub RefreshCustomAttributes()
         ' The control is rebuilt for the current offer's key and its custom attribute values. The
         ' offer key must be numeric text for CLng.
-        fvCustomAttributes.SetupNewControl(eTables.ePropertyOffersLeasing, CLng(mDealLeasingOfferInfo.DealLeasingOfferUC), Split(""), mDealLeasingOfferInfo.CustomAttributeCollection)
+        fvCustomAttributes.SetupNewControl(eTables.eLeaseTable, CLng(mDealLeasingOfferInfo.DealLeasingOfferUC), Split(""), mDealLeasingOfferInfo.CustomAttributeCollection)
 
     End Sub
 

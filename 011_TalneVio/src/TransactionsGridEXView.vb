@@ -17,7 +17,7 @@ Public Class TransactionsGridEXView
         Get
             If MyBase.CanEdit = False Then Return False
 
-            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.Office Then
+            If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
                 'If it's office version you can edit all deals
                 Return True
             End If

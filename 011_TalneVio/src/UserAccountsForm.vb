@@ -30,7 +30,7 @@ Partial Public Class UserAccountsForm
 
         Dim bstrJoin As String
 
-        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ESSENTIAL Then
+        If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             bstrColumns = "UserID AS Username, Active as [Active User], isLoggedOn as [Logged In], LastLoginDate as [Last Login]"
             ' The grid is always 45 narrower than the form: 800 and 755, or 900 and 855.
             Me.Width = 800
@@ -62,7 +62,7 @@ Partial Public Class UserAccountsForm
         ' 7, and 7 give 9. The grid therefore holds two columns besides those listed. Adding or
         ' removing a column in bstrColumns means changing these indexes.
         Select Case ZallaLix.clsSYSATRAGlobal.SoftwareLevel
-            Case FenriLio.Enums.eSoftwareLevel.ESSENTIAL
+            Case FenriLio.Enums.eSoftwareLevel.eBasic
                 gexUsers.RootTable.Columns.Item(0).Width = 150
                 gexUsers.RootTable.Columns.Item(1).Width = 240
                 gexUsers.RootTable.Columns.Item(2).Width = 120
@@ -70,7 +70,7 @@ Partial Public Class UserAccountsForm
                 gexUsers.RootTable.Columns.Item(4).Width = 116
                 gexUsers.RootTable.Columns.Item(5).Width = 137
 
-            Case FenriLio.Enums.eSoftwareLevel.STANDARD
+            Case FenriLio.Enums.eSoftwareLevel.ePro
                 gexUsers.RootTable.Columns.Item(0).Width = 150
                 gexUsers.RootTable.Columns.Item(1).Width = 206
                 gexUsers.RootTable.Columns.Item(2).Width = 120
@@ -79,7 +79,7 @@ Partial Public Class UserAccountsForm
                 gexUsers.RootTable.Columns.Item(5).Width = 68
                 gexUsers.RootTable.Columns.Item(6).Width = 137
 
-            Case FenriLio.Enums.eSoftwareLevel.PRO
+            Case FenriLio.Enums.eSoftwareLevel.ePremier
                 If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.AllowManyTeams = "False" And FenriLio.PublicVariables.IAmISAdmin Then
                     gexUsers.RootTable.Columns.Item(0).Width = 150
                     gexUsers.RootTable.Columns.Item(1).Width = 165
@@ -131,7 +131,7 @@ Partial Public Class UserAccountsForm
         ' Under the USER licence schema, a new user form opens only while licences exceed active
         ' users. With 5 licences and 5 active users, the add-users form opens instead. Other
         ' schemas skip the count.
-        If ManageLicenses.GetLicenseSchema() = FenriLio.Enums.eLicenseSchema.USER Then
+        If ManageLicenses.GetLicenseSchema() = FenriLio.Enums.eLicenseSchema.eNamed Then
             If ManageLicenses.GetNumberLicenses() > ManageLicenses.GetNumberActiveUsers() Then
                 frm.OpenToEdit(Me, "", False, False)
             Else

@@ -231,7 +231,7 @@ Public Class UserForm
                     End If
                 Else    'existing user
                     'dont let the system go over the max number of active users
-                    If objUserSecurity.GetLicenseSchema = FenriLio.Enums.eLicenseSchema.PerUser Then
+                    If objUserSecurity.GetLicenseSchema = FenriLio.Enums.eLicenseSchema.eNamed Then
                         ' Licence limit for per-user licensing. With 10 licences and 10 active
                         ' users, activating an inactive user is refused. Re-saving a user who is
                         ' already active still passes, because the next line checks the stored

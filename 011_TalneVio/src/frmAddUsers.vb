@@ -64,7 +64,7 @@ Public Class frmAddUsers
         pnlAdditionalUsers.Visible = False
         pnlUpgradeOptions.Visible = True
         ' Upgrading is offered only below Pro.
-        If SoftwareLevel < eSoftwareLevel.Pro Then
+        If SoftwareLevel < eSoftwareLevel.ePremier Then
             cmdUpgradeSystem.Enabled = True
         Else
             cmdUpgradeSystem.Enabled = False
@@ -189,7 +189,7 @@ Public Class frmAddUsers
 
         ' Settings are saved before the new process starts, so the restarted instance reads the
         ' new level.
-        If nLic.SoftwareLevel > eSoftwareLevel.Basic Then
+        If nLic.SoftwareLevel > eSoftwareLevel.eBasic Then
             prgSettings.SoftwareLevel = nLic.SoftwareLevel
             blPrg.updateProgramSettings(prgSettings)
             [Global].MsgBoxes.StandardInformation("Your software level has been updated. We will now shut down and restart TalneVio for the change to take effect.", "TalneVio")

@@ -27,7 +27,7 @@ Public Class frmAdminActionTypes
     Private Sub optBrokerage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBrokerage.CheckedChanged
 
 
-        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Brokerage, teamucs)
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eBrokerageDeal, teamucs)
         Me.Close()
         Me.Dispose()
 
@@ -36,7 +36,7 @@ Public Class frmAdminActionTypes
     Private Sub optContacts_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optContacts.CheckedChanged
 
 
-        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Contact, teamucs)
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eAllDeals, teamucs)
         Me.Close()
         Me.Dispose()
 
@@ -44,7 +44,7 @@ Public Class frmAdminActionTypes
     Private Sub optFinancing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFinancing.CheckedChanged
 
 
-        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Financing, teamucs)
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eFinancingDeal, teamucs)
         Me.Close()
         Me.Dispose()
 
@@ -53,7 +53,7 @@ Public Class frmAdminActionTypes
     Private Sub optLeasing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLeasing.CheckedChanged
 
 
-        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.Leasing, teamucs)
+        ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eLeasingDeal, teamucs)
         Me.Close()
         Me.Dispose()
 

@@ -117,9 +117,9 @@ Public Class frmLeadResponse
         ' Follow-ups are set to WaitingResponse; returns are marked Saved.
         If FormType = "Followup" Then
             LeadInfo.LeadFollowUpDate = Me.dtDate.Text
-            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.WaitingResponse
+            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eAssigned
         Else
-            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.Saved
+            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned
         End If
 
         'Save Call Back information in Activity Table

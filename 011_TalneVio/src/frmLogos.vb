@@ -13,7 +13,7 @@ Public Class frmLogos
     Public Shared Sub OpenForm()
         Dim MyForm As New frmLogos
         ' Points the control at tblLogos as image documents before RefreshGridEx loads the grid.
-        MyForm.LogoPicControl.SetupNewControl(FenriLio.Enums.eTables.tblLogos, 0, FenriLio.Enums.eDocumentTypes.ImageDocument, "Logos")
+        MyForm.LogoPicControl.SetupNewControl(FenriLio.Enums.eTables.eLogosTable, 0, FenriLio.Enums.eDocumentTypes.ePhoto, "Logos")
         MyForm.LogoPicControl.RefreshGridEx()
         Call TalneVioApp.MainForm.DisplayDialogForm(MyForm)
     End Sub

@@ -233,10 +233,10 @@ Public Class frmReportViewer
 
 
                     If myReportNameEnum = eReportNames.eIndividualContact Then
-                        IndividualFilterTable = eTables.Contacts
+                        IndividualFilterTable = eTables.eContactTable
                         individualreportUC = CType(myReportCriteria.IndividualReportUC, Long)
                     ElseIf myReportNameEnum = eReportNames.eIndividualProperty Then
-                        IndividualFilterTable = eTables.Properties
+                        IndividualFilterTable = eTables.ePropertyTable
                         individualreportUC = myReportCriteria.IndividualReportUC
                     Else
                         IndividualFilterTable = Nothing
@@ -327,10 +327,10 @@ Public Class frmReportViewer
                         ' Individual contact and property reports are linked to their record. All
                         ' other reports are filed with table 0 and record 0, linked to nothing.
                         If myReportNameEnum = eReportNames.eIndividualContact Then
-                            objDocument.DocumentTableUC_FK = eTables.Contacts
+                            objDocument.DocumentTableUC_FK = eTables.eContactTable
                             objDocument.DocumentRecordUC_FK = myReportCriteria.IndividualReportUC
                         ElseIf myReportNameEnum = eReportNames.eIndividualProperty Then
-                            objDocument.DocumentTableUC_FK = eTables.Properties
+                            objDocument.DocumentTableUC_FK = eTables.ePropertyTable
                             objDocument.DocumentRecordUC_FK = myReportCriteria.IndividualReportUC
 
                         Else
@@ -342,7 +342,7 @@ Public Class frmReportViewer
                         objDocument.DocumentIsLinkToComputer = False
                         objDocument.DocumentDescription = DocumentName
                         objDocument.DocumentIsWebsite = False
-                        objDocument.DocumentType = eDocumentTypes.Report
+                        objDocument.DocumentType = eDocumentTypes.eReport
                         objDocument.DocumentWhoEnteredUserLogin_FK = PublicVariables.CurrentUserID
                         ' The export runs before SaveDocument. A failed export therefore creates
                         ' no document record, while a failed save leaves the PDF behind in

@@ -309,7 +309,7 @@ Partial Public Class frmReportWizard
         'put a check box next to the listing which defaults in hidden uc, then file as then blank.  The blank
         'should receive the incremental string build of user names.
 
-        If SoftwareLevel = eSoftwareLevel.Production Then
+        If SoftwareLevel = eSoftwareLevel.ePremier Then
           ' The combined-list option is hidden at the Production software level.
           Me.frameSalespeopleOption.Visible = False
         End If

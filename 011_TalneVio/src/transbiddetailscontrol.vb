@@ -75,13 +75,13 @@ Partial Public Class TransBidDetailsControl
 
         ' Set up before the bid loads. For a new bid the key is 0 until SaveBidData passes in the
         ' saved key.
-        BidDocControl.SetupNewControl(eTables.tblDealBrokerageBid, pUniqueCode, FenriLio.Enums.eDocumentTypes.eBid, "Bid")
+        BidDocControl.SetupNewControl(eTables.eBidTable, pUniqueCode, FenriLio.Enums.eDocumentTypes.eDocument, "Bid")
         BidDocControl.RefreshGridEx()
 
         'does the user have access to see this commission
-        bdoesUserUCOwnThisCommission = mCommissions.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, Functions.Deals.GetGeneralDealFromSpecificDeal(pBrokerageUC, FenriLio.Enums.eDealType.BrokerageSide), Enums.eTables.tblDealBrokerageBid, pUniqueCode, CStr(Functions.User.GetUCsForAssortedLists(ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, False, True, True)))
+        bdoesUserUCOwnThisCommission = mCommissions.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, Functions.Deals.GetGeneralDealFromSpecificDeal(pBrokerageUC, FenriLio.Enums.eDealTypes.eBrokerageDeal), Enums.eTables.eBidTable, pUniqueCode, CStr(Functions.User.GetUCsForAssortedLists(ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, False, True, True)))
         If bdoesUserUCOwnThisCommission = True Then
-            CommishControl.FillCommissionControl(Enums.eTables.tblDealBrokerageBid, pUniqueCode)
+            CommishControl.FillCommissionControl(Enums.eTables.eBidTable, pUniqueCode)
             ' Item 5 is CommissionTab, the sixth page in the designer's AddRange order. It is
             ' shown only to users allowed to view this commission.
             tabBid.TabPages.Item(5).TabVisible = True
@@ -463,7 +463,7 @@ Partial Public Class TransBidDetailsControl
         If cmbBroker.SelectedItem Is Nothing Then
             sContact = Trim(cmbBroker.Text)
             If sContact <> "" Then
-                lNewUC = Functions.Contact.QuickAddContact(sContact, eABookClassTypes.NONE, eABookEntityTypes.Indivual)
+                lNewUC = Functions.Contact.QuickAddContact(sContact, eABookClassTypes.eNone, eABookEntityTypes.eIndividual)
                 ParentTransactionForm.RefreshAllContactCombos()
                 RefreshAllContactCombos()
                 Functions.ComboBox.SetComboSelectionValue(cmbBroker, lNewUC)
@@ -481,7 +481,7 @@ Partial Public Class TransBidDetailsControl
         If cmbBidder.SelectedItem Is Nothing Then
             sContact = Trim(cmbBidder.Text)
             If sContact <> "" Then
-                lNewUC = Functions.Contact.QuickAddContact(sContact, eABookClassTypes.NONE, eABookEntityTypes.Indivual)
+                lNewUC = Functions.Contact.QuickAddContact(sContact, eABookClassTypes.eNone, eABookEntityTypes.eIndividual)
                 ParentTransactionForm.RefreshAllContactCombos()
                 RefreshAllContactCombos()
                 Functions.ComboBox.SetComboSelectionValue(cmbBidder, lNewUC)
@@ -523,7 +523,7 @@ Partial Public Class TransBidDetailsControl
                 Dim mContact As New SRBusinessLogic.SRBLAddressBook
                 Dim mIndv As New clsAddressBookIndividual
                 mIndv = CType(mContact.GetContactInfo(CType(cmbBidder.SelectedItem.Value, Integer)), ZallaLix.clsAddressBookIndividual)
-                FaxCoverSheet.OpenToPrint(eTables.tblDealBrokerageBid, mIndv)
+                FaxCoverSheet.OpenToPrint(eTables.eBidTable, mIndv)
             End If
         Catch ex As Exception
             ErrorHandling.HandleError(ex, "", False, False)
@@ -546,7 +546,7 @@ Partial Public Class TransBidDetailsControl
                 Dim mContact As New SRBusinessLogic.SRBLAddressBook
                 Dim mIndv As New clsAddressBookIndividual
                 mIndv = CType(mContact.GetContactInfo(CType(cmbBroker.SelectedItem.Value, Integer)), ZallaLix.clsAddressBookIndividual)
-                FaxCoverSheet.OpenToPrint(eTables.tblDealBrokerageBid, mIndv)
+                FaxCoverSheet.OpenToPrint(eTables.eBidTable, mIndv)
             End If
         Catch ex As Exception
             ErrorHandling.HandleError(ex, "", False, False)
@@ -636,7 +636,7 @@ Partial Public Class TransBidDetailsControl
         " FROM (tblNotes " & _
         " INNER JOIN tblUserSecurity ON tblNotes.NoteWhoEnteredUserLogin_FK=tblUserSecurity.UserID) " & _
         "INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK=tblAddressBook.ABookUniqueCode " & _
-        " WHERE NoteTableUC_FK = " & eTables.tblDealBrokerageBid & _
+        " WHERE NoteTableUC_FK = " & eTables.eBidTable & _
         " AND NoteRecordUC_FK = " & mUniqueCode & _
         " ORDER BY NoteDateTimeEntered DESC "
 
@@ -695,7 +695,7 @@ Partial Public Class TransBidDetailsControl
         mNote = mNoteObj.GetNote(CType(NoteUC, Long))
         mNote.Note = txtNotes.Text
         mNote.NoteRecordUC_FK = mUniqueCode
-        mNote.NoteTableUC_FK = Enums.eTables.tblDealBrokerageBid
+        mNote.NoteTableUC_FK = Enums.eTables.eBidTable
 
         Return mNote
     End Function
@@ -838,7 +838,7 @@ Partial Public Class TransBidDetailsControl
 
     Private Sub RefreshCustomAttributes()
 
-        fvCustomAttributes.SetupNewControl(Enums.eTables.tblDealBrokerageBid, _
+        fvCustomAttributes.SetupNewControl(Enums.eTables.eBidTable, _
                                         mUniqueCode, _
                                         Split("", " ", -1, CompareMethod.Binary), _
                                         mDealBrokerageBid.CustomAttributeCollection)

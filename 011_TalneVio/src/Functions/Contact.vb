@@ -91,7 +91,7 @@ Namespace [Global].Functions
                         ' With first-that-exists, a row with no address is skipped. The explicit
                         ' choices always add an entry, even "Name <>" when that field is empty.
                         Select Case WhichEmail
-                            Case Enums.eEmailAddressToUse.UseFirstEmailThatExists
+                            Case FenriLio.Enums.eEmailAddressToUse.UseFirstEmailThatExists
                                 If dt.Rows(i)("Email1") & "" <> "" Then
                                     tmp = dt.Rows(i)("FileAs") & "<" & dt.Rows(i)("Email1") & ">"
                                 ElseIf dt.Rows(i)("Email2") & "" <> "" Then
@@ -99,11 +99,11 @@ Namespace [Global].Functions
                                 ElseIf dt.Rows(i)("Email3") & "" <> "" Then
                                     tmp = dt.Rows(i)("FileAs") & "<" & dt.Rows(i)("Email3") & ">"
                                 End If
-                            Case Enums.eEmailAddressToUse.UseEmail1
+                            Case FenriLio.Enums.eEmailAddressToUse.UseEmail1
                                 tmp = dt.Rows(i)("FileAs") & "<" & dt.Rows(i)("Email1") & ">"
-                            Case Enums.eEmailAddressToUse.UseEmail2
+                            Case FenriLio.Enums.eEmailAddressToUse.UseEmail2
                                 tmp = dt.Rows(i)("FileAs") & "<" & dt.Rows(i)("Email2") & ">"
-                            Case Enums.eEmailAddressToUse.UseEmail3
+                            Case FenriLio.Enums.eEmailAddressToUse.UseEmail3
                                 tmp = dt.Rows(i)("FileAs") & "<" & dt.Rows(i)("Email3") & ">"
                         End Select
 
@@ -217,7 +217,7 @@ Namespace [Global].Functions
         ''' <summary>
         ''' Returns the unique code of an existing matching contact, or of a newly saved one.
         ''' </summary>
-        Public Shared Function QuickAddContact(ByVal ContactName As String, Optional ByVal classtype As FenriLio.Enums.eABookClassTypes = Enums.eABookClassTypes.noneselected, Optional ByVal entitytype As FenriLio.Enums.eABookEntityTypes = Enums.eABookEntityTypes.isIndividual) As Integer
+        Public Shared Function QuickAddContact(ByVal ContactName As String, Optional ByVal classtype As FenriLio.Enums.eABookClassTypes = FenriLio.Enums.eABookClassTypes.eNone, Optional ByVal entitytype As FenriLio.Enums.eABookEntityTypes = Enums.eABookEntityTypes.eIndividual) As Integer
             Dim entitytypeuc As String
             Dim ab As ZallaLix.clsAddressBook
             Dim dt As DataTable
@@ -231,7 +231,7 @@ Namespace [Global].Functions
             ContactName = Trim(StrConv(ContactName, VbStrConv.ProperCase))
             If ContactName <> "" Then
 
-                If entitytype = Enums.eABookEntityTypes.isIndividual Then
+                If entitytype = Enums.eABookEntityTypes.eIndividual Then
                     fullname = FenriLio.Functions.Contact.ParseName(ContactName)
                     dt = FenriLio.Functions.Contact.GetContactIndividualFileAsChoices(fullname, "")
                     If dt.Rows.Count > 0 Then
@@ -253,7 +253,7 @@ Namespace [Global].Functions
                     If Not ab Is Nothing Then
 
                         ' make sure they are of correct class type in case name already existed in another class type
-                        If classtype <> Enums.eABookClassTypes.noneselected Then
+                        If classtype <> FenriLio.Enums.eABookClassTypes.eNone Then
                             entitytypeuc = GetDefaultEntryTypeUCOnClassType(classtype)
                             ' Both the list and the key are wrapped in commas, so only a whole
                             ' entry matches and a key that is a prefix of another is not counted.
@@ -269,7 +269,7 @@ Namespace [Global].Functions
                 Else
 
                     Select Case entitytype
-                        Case Enums.eABookEntityTypes.isIndividual
+                        Case Enums.eABookEntityTypes.eIndividual
                             Dim abi As New ZallaLix.clsAddressBookIndividual
 
                             ab = abi
@@ -279,11 +279,11 @@ Namespace [Global].Functions
                             abi.Salutation = fullname.Salutation
                             abi.Suffix = fullname.Suffix
 
-                        Case Enums.eABookEntityTypes.isCompany
+                        Case Enums.eABookEntityTypes.eCompany
                             ab = New ZallaLix.clsAddressBookCompany
                             ab.CompanyName = fa
 
-                        Case Enums.eABookEntityTypes.isEntity
+                        Case Enums.eABookEntityTypes.eEntity
                             ab = New ZallaLix.clsAddressBookEntity
                             ab.CompanyName = fa
 
@@ -292,12 +292,12 @@ Namespace [Global].Functions
                     ab.FileAs = fa
                     ab.DateTimeEntered = FenriLio.Functions.Dates.GetNow("")
                     ab.WhoEntered = FenriLio.PublicVariables.CurrentUserID
-                    ab.StatusUC_FK = Enums.eABookStatus.active
+                    ab.StatusUC_FK = FenriLio.Enums.eABookStatus.eActive
                     ' Quick-added contacts are private and owned by the current user.
                     ab.IsPrivate = True
                     ab.OwnerID = FenriLio.PublicVariables.CurrentUserID
 
-                    If classtype <> Enums.eABookClassTypes.noneselected Then
+                    If classtype <> FenriLio.Enums.eABookClassTypes.eNone Then
                         ab.RelatedEntryTypes = GetDefaultEntryTypeUCOnClassType(classtype)
                     End If
 
@@ -319,7 +319,7 @@ Namespace [Global].Functions
             Dim i As Integer
             Dim canview As Boolean
 
-            FenriLio.Functions.ComboBox.SetMCComboSelectionValue(cmb, contactuc)
+            TalneVio.Global.Functions.ComboBox.SetMCComboSelectionValue(cmb, contactuc)
             ' A row is injected only when a non-zero code is not already in the list, so a contact
             ' outside the loaded rows still displays.
             If Val(contactuc) <> 0 And cmb.SelectedIndex = -1 Then
@@ -348,7 +348,7 @@ Namespace [Global].Functions
                 Next
                 dt.Rows.Add(dr)
                 ' The selection is set again because the first attempt found no matching row.
-                FenriLio.Functions.ComboBox.SetMCComboSelectionValue(cmb, contactuc)
+                TalneVio.Global.Functions.ComboBox.SetMCComboSelectionValue(cmb, contactuc)
             Else
                 cmb.Enabled = True
                 canview = True
@@ -365,7 +365,7 @@ Namespace [Global].Functions
             Dim i As Integer
             Dim canview As Boolean
 
-            FenriLio.Functions.ComboBox.SetComboSelectionValue(cmb, contactuc)
+            TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(cmb, contactuc)
             If Val(contactuc) <> 0 And cmb.SelectedIndex = -1 Then
                 Dim bl As New SRBusinessLogic.SRBLAddressBook
                 If bl.CanUserViewContact(FenriLio.PublicVariables.IdsForAllContactsLists, CType(contactuc, Integer), False) Or DoNotRestrict Then
@@ -388,7 +388,7 @@ Namespace [Global].Functions
                     End If
                 Next
                 dt.Rows.Add(dr)
-                FenriLio.Functions.ComboBox.SetComboSelectionValue(cmb, contactuc)
+                TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(cmb, contactuc)
             Else
                 cmb.Enabled = True
                 canview = True

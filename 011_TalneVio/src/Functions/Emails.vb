@@ -846,7 +846,7 @@ Public Class Emails
                 ' never created. A COMException here skips all record creation.
                 olMail.SaveAs(mFilename, Microsoft.Office.Interop.Outlook.OlSaveAsType.olMSG)
                 'NOW we've saved the item, generate the doc record
-                If (TableUC <> eTables.NotSpecified And RecordUC <> 0) Or ToEmailContactUCs = "" Then
+                If (TableUC <> eTables.eNotSpecified And RecordUC <> 0) Or ToEmailContactUCs = "" Then
                     If mNewfilename = "" Then
                         mOutlook.DocumentPath = mDocSaveName 'instead of desc 
                     Else
@@ -858,7 +858,7 @@ Public Class Emails
                     ' Left caps the description at 300 characters, so a long To list plus the
                     ' subject is cut there.
                     mOutlook.DocumentDescription = Left("Email to: " & olMail.To & " " & olMail.Subject, 300)
-                    mOutlook.DocumentType = eDocumentTypes.Email
+                    mOutlook.DocumentType = eDocumentTypes.eEmail
                     mOutlook.DocumentTableUC_FK = TableUC
                     mOutlook.DocumentRecordUC_FK = RecordUC
                     ' With a custom file name, this flag marks DocumentPath as a full path rather
@@ -879,7 +879,7 @@ Public Class Emails
                         ' the record-linked document, so it is skipped in the recipient list. The
                         ' Long-to-String comparison relies on Option Strict Off, and a non-numeric
                         ' entry raises an error caught by the outer handler.
-                        If (TableUC = eTables.Individual And RecordUC <> arrContacts(indContact)) Or (TableUC <> eTables.Individual) Then
+                        If (TableUC = eTables.eContactTable And RecordUC <> arrContacts(indContact)) Or (TableUC <> eTables.eContactTable) Then
                             mOutlook = New clsDocuments
                             If mNewfilename = "" Then
                                 mOutlook.DocumentPath = mDocSaveName 'instead of desc
@@ -890,8 +890,8 @@ Public Class Emails
                             mOutlook.DocumentIsLinkToComputer = False
                             mOutlook.DocumentWhoEnteredUserLogin_FK = FenriLio.PublicVariables.CurrentUserID
                             mOutlook.DocumentDescription = Left("Email to: " & olMail.To & " " & olMail.Subject, 300)
-                            mOutlook.DocumentType = eDocumentTypes.Email
-                            mOutlook.DocumentTableUC_FK = eTables.Individual
+                            mOutlook.DocumentType = eDocumentTypes.eEmail
+                            mOutlook.DocumentTableUC_FK = eTables.eContactTable
                             mOutlook.DocumentRecordUC_FK = arrContacts(indContact)
                             mOutlook.DocumentLocationChosenByUser = FenriLio.Functions.DataFormat.GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.PromptToChooseLocation) 'D422
 

@@ -1237,7 +1237,7 @@ Namespace [Global].Functions
                     CancelProcess = True
                     RaiseEvent FinishedProcess()
                     'Additional error checking for when Outlook can't even be opened and the non-English version message is returned from Windows
-                ElseIf Misc.IsOutlookOpen() = FenriLio.Enums.eOutlookIsOpen.blnFalse Then
+                ElseIf Misc.IsOutlookOpen() = FenriLio.Enums.eOutlookIsOpen.eNo Then
                     MsgBoxes.StandardError("Could not process - Outlook must be open for sync to work correctly!", "TalneVio")
                 Else
                     ErrorHandling.HandleError(exc, "", False, False)

@@ -96,7 +96,7 @@ Public Class Properties
         d = Data.GetDataTable(s, False)
         If d.Rows.Count > 0 Then
             ' Appending "" lets a null type compare as empty, so it never matches PackageComplex.
-            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.PackageComplex Then b = True
+            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.ePackage Then b = True
         End If
         Return b
 
@@ -117,7 +117,7 @@ Public Class Properties
             " WHERE P.PropertyUC=" & PropertyUC
         d = Data.GetDataTable(s, False)
         If d.Rows.Count > 0 Then
-            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.PackageComplex Then b = True
+            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.ePackage Then b = True
         End If
         Return b
 

@@ -64,14 +64,14 @@ Namespace [Global].Functions
 
         Public Shared Function IsOutlookOpen() As eOutlookIsOpen
             Try
-                IsOutlookOpen = eOutlookIsOpen.No
+                IsOutlookOpen = eOutlookIsOpen.eNo
                 Dim olApp As Object
                 olApp = GetObject("", "Outlook.Application")
                 If olApp Is Nothing Then GoTo SkipTest
                 If olApp.ActiveWindow Is Nothing Then GoTo SkipTest
-                Return eOutlookIsOpen.Yes
+                Return eOutlookIsOpen.eYes
             Catch ex As Exception
-                Return eOutlookIsOpen.Error
+                Return eOutlookIsOpen.eError
             End Try
 SkipTest:
         End Function
@@ -79,25 +79,25 @@ SkipTest:
         Public Shared Function CheckIfInUse(ByVal tbl As eTables, ByVal entry As String) As Boolean
             Dim sql As String
             Select Case tbl
-                Case eTables.UserSecurityGroups
+                Case eTables.eUserSecurityGroupsTable
                     sql = "SELECT UserSecurityGroupID FROM tblUserSecurity WHERE UserSecurityGroupID='" & SQLFormat.Apostrophe(entry) & "'"
-                Case eTables.Teams
+                Case eTables.eAbookRelatedTeam
                     sql = "SELECT TeamUC_FK FROM tblAbookRelatedTeam WHERE ABookUniqueCode_FK NOT IN (SELECT ABookUniqueCode_FK FROM tblUserSecurity) AND TeamUC_FK = " & CLng(entry)
-                Case eTables.PropertyRelatedTeams
+                Case eTables.ePropertyRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblPropertyRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.DealRelatedTeams
+                Case eTables.eDealRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblDealRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.CustomAttributeFieldRelatedTeams
+                Case eTables.eCustomAttributeFieldRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblCustomAttributeFieldRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.DocTemplateRelatedTeams
+                Case eTables.eDocTemplateRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblDocTemplateRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.EmailTemplateRelatedTeams
+                Case eTables.eEmailTemplateRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblEmailTemplateRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.ActionPlanTemplateRelatedTeams
+                Case eTables.eActionPlanTemplateRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblActionPlanTemplateRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.ExcelImportMapRelatedTeams
+                Case eTables.eExcelImportMapRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblExcelImportMapRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
-                Case eTables.ImportBatchRelatedTeams
+                Case eTables.eImportBatchRelatedTeamTable
                     sql = "SELECT TeamUC_FK FROM tblImportBatchRelatedTeam WHERE TeamUC_FK=" & CLng(entry)
                 Case Else
                     Exit Function
@@ -156,7 +156,7 @@ SkipTest:
             ZallaLix.Global.PublicVariables.CurrentUserCompanyInfo = cinfo.GetCompanyInfo
 
             clsSYSATRAGlobal.dsSupervisorsAndAssistants = User.FillSupervisorsAndAssistantsDataSet(LoginName)
-            If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.Lite Then
+            If clsSYSATRAGlobal.SoftwareLevel = eSoftwareLevel.eBasic Then
                 IdsForAllContactsLists = ""
                 IdsForMyContactsLists = ""
                 FullSAAGidsList = ""
