@@ -1275,10 +1275,10 @@ namespace Janus.Windows.Schedule
 				else
 				{
 					app.IsBeingDeletedFromRecurrencePattern = true;
-					if (app.Exception())
+					if (app.CreateException())
 					{
 						app.IsBeingDeletedFromRecurrencePattern = false;
-						app.InnerList.Deleted = true;
+						app.Exception.Deleted = true;
 					}
 					else
 					{
@@ -1468,7 +1468,7 @@ namespace Janus.Windows.Schedule
 						// appointment keeps its former Index.
 						index = app.Index;
 						this.InternalRemove (app);
-						app.Index = index;
+						app.SetIndex(index);
 
 						this.recurrenceAppointments.Remove(app);
 					}

@@ -1360,13 +1360,13 @@ namespace Janus.Windows.Schedule
                 }
                 // BeginEdit/EndEdit and EndCurrentEdit run only when the appointment is not in its
                 // own edit. During an edit, committing is left to that edit.
-                if (!appointment.IsEditing() && obj is IEditableObject) {
+                if (!appointment.IsEditing && obj is IEditableObject) {
                     ((IEditableObject)obj).BeginEdit();
                 }
                 if (this.recurrenceInfoProperty != null && !this.recurrenceInfoProperty.IsReadOnly) {
                     this.recurrenceInfoProperty.SetValue(obj, appointment.RecurrencePatternInfo);
                 }
-                if (!appointment.IsEditing() && obj is IEditableObject) {
+                if (!appointment.IsEditing && obj is IEditableObject) {
                     ((IEditableObject)obj).EndEdit();
                 }
                 // The schedule is set for the duration of Matches. An appointment that no longer
@@ -1387,7 +1387,7 @@ namespace Janus.Windows.Schedule
                         appointment.schedule = null;
                     }
                 }
-                if (!appointment.IsEditing()) {
+                if (!appointment.IsEditing) {
                     this.currencyManager.EndCurrentEdit();
                 }
             }
@@ -1407,13 +1407,13 @@ namespace Janus.Windows.Schedule
                 else {
                     obj = this.currencyManager.List[appointment.dataRowIndex];
                 }
-                if (!appointment.IsEditing() && obj is IEditableObject) {
+                if (!appointment.IsEditing && obj is IEditableObject) {
                     ((IEditableObject)obj).BeginEdit();
                 }
                 if (this.settingsProperty != null && !this.settingsProperty.IsReadOnly) {
                     this.settingsProperty.SetValue(obj, appointment.SettingsInfo);
                 }
-                if (!appointment.IsEditing() && obj is IEditableObject) {
+                if (!appointment.IsEditing && obj is IEditableObject) {
                     ((IEditableObject)obj).EndEdit();
                 }
                 // Filter handling matches UpdateRecurrenceInDataSource: a non-matching appointment
@@ -1432,7 +1432,7 @@ namespace Janus.Windows.Schedule
                         appointment.schedule = null;
                     }
                 }
-                if (!appointment.IsEditing()) {
+                if (!appointment.IsEditing) {
                     this.currencyManager.EndCurrentEdit();
                 }
             }

@@ -627,7 +627,7 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Represent the CurrencyManager
         /// </summary>
-        protected CurrencyManager CurrencyManager
+        internal CurrencyManager CurrencyManager
         {
             get
             {

@@ -410,6 +410,7 @@ namespace Janus.Windows.Schedule
 		private void OnQueryAppointment(EventArgs e) { }
 		private void ShowDropDown(Rectangle bounds, bool focus) { }
 
+
 		/// Accepts an appointment into the collection: it gets this Schedule.
 		internal bool w(ScheduleAppointment app) { return app != null; }
 
@@ -423,6 +424,12 @@ namespace Janus.Windows.Schedule
 		#endregion
 
 		#region layouts
+		/// Reads one stored format style of the Schedule.
+		private void Layout(JanusLayoutReader reader, string name, ScheduleFormatStyle style)
+		{
+			if (style != null)
+				reader.DeserializeObject(name, style);
+		}
 		private void SaveScheduleLayout() { if (this.CurrentLayout != null) this.CurrentLayout.Update(); }
 		private void SetLayout(JanusLayoutReader reader, PersistenceMode mode) { this.Layout(reader, mode); }
 		private string SaveLayoutAsStringInternal(PersistenceMode mode) { return this.SaveLayoutOnJanusFormat(mode); }

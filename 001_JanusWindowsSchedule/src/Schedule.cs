@@ -109,7 +109,7 @@ namespace Janus.Windows.Schedule
 		private bool showOwnerList = true;
 		private bool showOwnersHeader = true;
 		private bool showOwnerCaptions = true;
-		private bool multiOwner;
+		internal bool multiOwner;
 		private bool showTimeAsClocks = true;
 		private bool compressWeekEnds;
 		private int reminderImageIndex = -2;
@@ -377,7 +377,7 @@ namespace Janus.Windows.Schedule
 		private PropertyDescriptor descriptionProperty;
 		private PropertyDescriptor allDayProperty;
 		private PropertyDescriptor imageProperty;
-		private bool bindingListChanged;
+		internal bool bindingListChanged;
 		private DataTable ownersTable;
 		private string startTimeMemberName;
 		private string endTimeMemberName;
@@ -470,7 +470,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (loadingLayout)
 			{
-				this.LoadLayout(info, default(PersistenceMode));
+				this.Layout(info, default(PersistenceMode));
 				return;
 			}
 			// Fields are read only when serializeFields is set. When they are read, the collection
@@ -491,7 +491,7 @@ namespace Janus.Windows.Schedule
 			{
 				propertyValue2.DeserializeObject(owners);
 			}
-			this.RefreshOwners();
+			this.RefreshOwners(false);
 			this.SetDataConnection(null, new BindingMemberInfo(""), false);
 			PropertyValue propertyValue3 = info["ScheduleAppointments"];
 			// Both appointment collections are created again and the recurrence list is emptied,

@@ -24,5 +24,8 @@ namespace Janus.Windows.Schedule
 				return null;
 			return new RecurrencePatternManager(this.recurrencePattern).NextReminder();
 		}
+		// Set while an occurrence is being turned into a deleted exception (Schedule's recurring delete).
+		internal bool IsBeingDeletedFromRecurrencePattern;
+		internal void SetIndex(int value) { this.index = value; }
 	}
 }

@@ -86,6 +86,25 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// Creates an appointment with the specified start time and text.
 		/// </summary>
+		public ScheduleAppointment(DateTime appointmentStart, DateTime appointmentEnd) : this(appointmentStart, appointmentEnd, "")
+		{
+		}
+
+		/// <summary>
+		/// Creates an appointment with the specified start time, end time and text.
+		/// </summary>
+		public ScheduleAppointment(DateTime appointmentStart, DateTime appointmentEnd, string text)
+		{
+			this.startTime = appointmentStart;
+			this.endTime = appointmentEnd;
+			this.duration = appointmentEnd.Subtract(appointmentStart);
+			this.text = text;
+			this.reminder = new Reminder(this);
+		}
+
+		/// <summary>
+		/// Creates an appointment with the specified start time and text.
+		/// </summary>
 		public ScheduleAppointment(DateTime appointmentStart, string text)
 		{
 			this.startTime = appointmentStart;
@@ -1508,6 +1527,34 @@ namespace Janus.Windows.Schedule
 			get
 			{
 				return this.endTime;
+			}			set
+			{
+				if (this.endTime == value)
+					return;
+				if (this.Schedule != null)
+				{
+					if (!this.Schedule.CanChangeAppointment(AppointmentChange.EndTime))
+						return;
+					if (this.recurrenceState == RecurrenceState.Occurrence && !this.CreateException())
+						return;
+					AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this, AppointmentChange.EndTime, value);
+					this.schedule.FireAppointmentChanging(e);
+					if (e.Cancel)
+						return;
+					this.endTime = (DateTime)e.ProposedValue;
+					this.duration = this.endTime.Subtract(this.startTime);
+					this.schedule.appointmentsLayoutDirty = true;
+					if (this.Schedule.AutoSaveOnPropertyChange(AppointmentChange.EndTime))
+						InvalidateRectangle();
+					else
+						ValuesChanged();
+					this.schedule.FireAppointmentChanged(this, AppointmentChange.EndTime);
+				}
+				else
+				{
+					this.endTime = value;
+					this.duration = this.endTime.Subtract(this.startTime);
+				}
 			}
 		}
 
@@ -1583,6 +1630,34 @@ namespace Janus.Windows.Schedule
 			get
 			{
 				return this.startTime;
+			}			set
+			{
+				if (this.startTime == value)
+					return;
+				if (this.Schedule != null)
+				{
+					if (!this.Schedule.CanChangeAppointment(AppointmentChange.StartTime))
+						return;
+					if (this.recurrenceState == RecurrenceState.Occurrence && !this.CreateException())
+						return;
+					AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this, AppointmentChange.StartTime, value);
+					this.schedule.FireAppointmentChanging(e);
+					if (e.Cancel)
+						return;
+					this.startTime = (DateTime)e.ProposedValue;
+					this.duration = this.endTime.Subtract(this.startTime);
+					this.schedule.appointmentsLayoutDirty = true;
+					if (this.Schedule.AutoSaveOnPropertyChange(AppointmentChange.StartTime))
+						InvalidateRectangle();
+					else
+						ValuesChanged();
+					this.schedule.FireAppointmentChanged(this, AppointmentChange.StartTime);
+				}
+				else
+				{
+					this.startTime = value;
+					this.duration = this.endTime.Subtract(this.startTime);
+				}
 			}
 		}
 

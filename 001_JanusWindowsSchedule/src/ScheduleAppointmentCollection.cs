@@ -16,6 +16,20 @@ namespace Janus.Windows.Schedule
 	internal bool notifySchedule;
 	string Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Identifier
 	{get{return null;}}
+		/// <summary>
+		/// A collection of the schedule's appointments; notifySchedule tells the schedule about
+		/// every add, removal and change (off for the schedule's internal lists).
+		/// </summary>
+		internal ScheduleAppointmentCollection(Schedule schedule, int capacity, bool notifySchedule)
+		{
+			this.schedule = schedule;
+			this.notifySchedule = notifySchedule;
+			this.items = new ArrayList(capacity > 0 ? capacity : 16);
+			this.sortedItems = new ArrayList(capacity > 0 ? capacity : 16);
+			this.sortComparer = new JNSR();
+			this.defaultDuration = TimeSpan.FromMinutes(30);
+		}
+
 		bool Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.IsCollection
 		{
 			get
@@ -43,16 +57,16 @@ namespace Janus.Windows.Schedule
 				scheduleappointment.dataRowIndex = items.Count;
 				items.Add(scheduleappointment);
 				i++;
-				schedule.a(this, scheduleappointment, EditType.Add);
+				schedule.AppointmentCollectionAction(this, scheduleappointment, EditType.Add);
 				apropertyvalue.DeserializeObject(scheduleappointment);
-				schedule.a(scheduleappointment, apropertyvalue.GetLayoutReader());
+				// The appointment's own values were read by DeserializeObject above.
 				// The binary search runs over the entries sorted so far, so each restored
 				// appointment goes straight to its sorted place and the list never needs a full
 				// sort.
 				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, sortComparer, 0), scheduleappointment);
 				apropertyvalue = info[ "ScheduleAppointment" + i];
 				AppointmentEventArgs appointmenteventargs = new AppointmentEventArgs(scheduleappointment);
-				schedule.a(appointmenteventargs);
+				schedule.FireAppointmentAdded(appointmenteventargs.Appointment);
 			}
 		}
 		int IList.IndexOf(object obj)
@@ -205,7 +219,7 @@ namespace Janus.Windows.Schedule
 		{
 			// With notifySchedule off, the appointment is removed without asking the schedule and
 			// without checking membership first.
-			if (!notifySchedule || (schedule.z(appointment) && items.Contains(appointment)))
+			if (!notifySchedule || (schedule.CanRemoveAppointment(appointment) && items.Contains(appointment)))
 			{
 				int i = appointment.index;
 				if (!notifySchedule)
@@ -398,7 +412,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (schedule.multiOwner)
 						{
-							scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+							scheduleappointmentowner = schedule.GetOwner(scheduleappointment.Owner);
 							if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
 							{
 								arraylist.Add(scheduleappointment);
@@ -425,7 +439,7 @@ namespace Janus.Windows.Schedule
 						{
 							if (schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
 								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
@@ -576,7 +590,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime <= daterange.End)
 				{
-					scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+					scheduleappointmentowner = schedule.GetOwner(scheduleappointment.Owner);
 					if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
 					{
 						arraylist.Add(scheduleappointment);
@@ -599,7 +613,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (schedule.multiOwner && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
 						{
-							scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+							scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
 							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
 							{
 								flag = true;
@@ -694,7 +708,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (schedule.multiOwner)
 					{
-						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+						scheduleappointmentowner = schedule.GetOwner(scheduleappointment.Owner);
 						if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
 						{
 							continue;
@@ -725,7 +739,7 @@ namespace Janus.Windows.Schedule
 							// only the j check applied.
 							if (scheduleappointment2.EndTime >= daterange.Start && scheduleappointment2.StartTime.Date <= daterange.End && schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
 								if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
 								{
 									continue;
@@ -823,7 +837,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (schedule.multiOwner)
 					{
-						scheduleappointmentowner = schedule.a(scheduleappointment.Owner);
+						scheduleappointmentowner = schedule.GetOwner(scheduleappointment.Owner);
 						if (scheduleappointmentowner == null || scheduleappointmentowner.Visible)
 						{
 							arraylist.Add(scheduleappointment);
@@ -847,7 +861,7 @@ namespace Janus.Windows.Schedule
 						{
 							if (schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.a(scheduleappointment3.Owner);
+								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
 								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
@@ -867,7 +881,7 @@ namespace Janus.Windows.Schedule
 		}
 		internal void NotifyEdit(ScheduleAppointment scheduleappointment, EditType edittype)
 		{
-			schedule.a(this, scheduleappointment, edittype);
+			schedule.AppointmentCollectionAction(this, scheduleappointment, edittype);
 		}
 		internal void RefreshSchedule()
 		{
@@ -1013,8 +1027,7 @@ namespace Janus.Windows.Schedule
 						((System.ComponentModel.IEditableObject)appointment.DataRow).EndEdit();
 					}
 					appointment.schedule.bindingListChanged = true;
-					appointment.GetStartTimeOfDay(false);
-					appointment.schedule = null;
+										appointment.schedule = null;
 					appointment.dataRow = null;
 				}
 				// DefaultDuration is applied only when the end time is also unset. An appointment
@@ -1051,8 +1064,7 @@ namespace Janus.Windows.Schedule
 					((System.ComponentModel.IEditableObject)appointment.DataRow).CancelEdit();
 				}
 				appointment.schedule.bindingListChanged = true;
-				appointment.GetStartTimeOfDay(false);
-				appointment.schedule = null;
+								appointment.schedule = null;
 				appointment.dataRow = null;
 			}
 		}

@@ -24,6 +24,16 @@ namespace Janus.Windows.Schedule
         private ScheduleFormatStyle formatStyle;
         private ScheduleFormatStyle alternatingFormatStyle;
         internal int opIndex = -1;
+
+        public ScheduleHourRange() { }
+
+        /// A range on the given day from start to end.
+        public ScheduleHourRange(ScheduleDayOfWeek dayOfWeek, TimeSpan start, TimeSpan end)
+        {
+            this.dayOfWeek = dayOfWeek;
+            this.hourRangeStart = start;
+            this.hourRangeEnd = end;
+        }
         internal IHourLayoutOwner owner = null;
 
         #region IJanusLayoutSupport Members

@@ -86,12 +86,12 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (ScheduleHourRange range in this.workingHoursRange[day.DayOfWeek])
 					if (!result.Contains(range))
-						result.InnerList.Add(range);
+						result.Add(range);
 			}
 			foreach (WorkingHourException exception in this.exceptions)
 			{
 				if (exception.DateRange.Start < dateRange.End && exception.DateRange.End > dateRange.Start)
-					result.InnerList.Add(exception.HourRange);
+					result.Add(exception.HourRange);
 			}
 			return result;
 		}
