@@ -305,6 +305,17 @@ namespace Janus.Windows.Schedule
 
     internal void CloseList() { this.UnDrop(true); }
 
+    // A key pressed while the list is open: Escape closes it; other keys are left to the Schedule.
+    internal bool a(Keys key)
+    {
+      if (key == Keys.Escape)
+      {
+        this.UnDrop(true);
+        return true;
+      }
+      return false;
+    }
+
     protected internal virtual void UnDrop(bool cancel)
     {
       // The hiding flag and isDropped make this re-entry safe: closing the form can call UnDrop

@@ -558,7 +558,7 @@ namespace Janus.Windows.Schedule
                     appDrawingArea.DayEnd = new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0);
 
                     if (IsGroupByMode())
-                        appDrawingArea.Owner = ar.GetDate();
+                        appDrawingArea.Owner = ar.GetOwner();
                     else
                         appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 
@@ -590,7 +590,7 @@ namespace Janus.Windows.Schedule
                     appDrawingArea.foreColor = Color.Empty;
 
                     if (IsGroupByMode())
-                        appDrawingArea.Owner = ar.GetDate();
+                        appDrawingArea.Owner = ar.GetOwner();
                     else
                         appDrawingArea.Owner = (ScheduleAppointmentOwner)null;
 

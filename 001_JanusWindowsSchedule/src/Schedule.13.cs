@@ -91,7 +91,7 @@ namespace Janus.Windows.Schedule
 
 
 				if (HasOwnerColumns())
-					EnsureVisible(currentAppointment.StartTime, this.GetOwnerIndex(currentAppointment.Owner));
+					EnsureVisible(currentAppointment.StartTime, this.GetOwner(currentAppointment.Owner));
 				else
 					EnsureVisible(currentAppointment.StartTime);
 

@@ -408,12 +408,12 @@ namespace Janus.Windows.Schedule
 					empty.X = 0;
 					if (empty.Contains(x, item.rz.Top))
 					{
-						return item.Appointment;
+						return item.GetOwner();
 					}
 				}
 				else if (item.rz.Contains(x, y))
 				{
-					return item.Appointment;
+					return item.GetOwner();
 				}
 			}
 			return null;
@@ -855,7 +855,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (DayColumn item in dayColumns)
 			{
-				if (item.Appointment == date)
+				if (item.GetDate() == date)
 				{
 					Invalidate(item.rz);
 				}
@@ -866,7 +866,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (DayColumn item in dayColumns)
 			{
-				if (item.Appointment == date.Date)
+				if (item.GetDate() == date.Date)
 				{
 					return item;
 				}
@@ -878,7 +878,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (DayColumn item in dayColumns)
 			{
-				if (item.Appointment == date.Date && owner != null && !(item.Appointment == null) && item.Appointment.Equals(owner))
+				if (item.GetDate() == date.Date && owner != null && !(item.Appointment == null) && item.Appointment.Equals(owner))
 				{
 					return item;
 				}
@@ -1103,7 +1103,7 @@ namespace Janus.Windows.Schedule
 				{
 					mouseCaptured = true;
 					bool allowDrop = AllowDrop;
-					JNSAD.a(this, true);
+					JNSAD.a((Control)this, true);
 					autoScrollAnchor = System.Drawing.Point.Empty;
 					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
 					// restored after it.
@@ -1114,7 +1114,7 @@ namespace Janus.Windows.Schedule
 						// example, (500 - (54 - 4)) / 90 gives 5.
 						DayColumns = (GetClientRight() - (dayAreaLeft - 4)) / lastGuideSpacing;
 					}
-					JNSAD.a(this, allowDrop);
+					JNSAD.a((Control)this, allowDrop);
 					Invalidate(true);
 					mouseCaptured = false;
 					mouseDownPoint = System.Drawing.Point.Empty;
@@ -1155,7 +1155,6 @@ namespace Janus.Windows.Schedule
 						DateTime dateTime = DateTime.MinValue;
 						if (view == ScheduleView.DayView)
 						{
-							this.EndDay(point);
 							if (headerControl == null || !headerControl.Bounds.Contains(e.X, e.Y))
 							{
 								DateTime dateTime2 = a(point);

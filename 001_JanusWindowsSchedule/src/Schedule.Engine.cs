@@ -53,6 +53,17 @@ namespace Janus.Windows.Schedule
 		internal int Value { get { JNSAT bar = this.schedule.verticalScroll; return bar != null ? bar.Value : this.schedule.firstVisibleRow; } }
 		internal int GetTopRow() { return this.Value; }
 		internal int c() { return this.Value; }
+		/// The first visible time of the day view.
+		internal DateTime a() { return this.schedule.GetFirstVisibleTime(this.Value); }
+	}
+
+	/// The owner a drag is over: its value and whether a value belongs to it.
+	internal class DropTarget
+	{
+		private readonly ScheduleAppointmentOwner owner;
+		internal DropTarget(ScheduleAppointmentOwner owner) { this.owner = owner; }
+		internal object Value { get { return this.owner != null ? this.owner.Value : null; } }
+		internal bool Contains(object value) { return this.owner != null && object.Equals(this.owner.Value, value); }
 	}
 
 	/// Owner of the current value of a multi-owner binding.
@@ -77,8 +88,10 @@ namespace Janus.Windows.Schedule
 		private IDisposable xv;
 		private ScheduleLayout adf;
 		private ScheduleRowScroll aciValue;
-		private ScheduleRowScroll aci { get { if (this.aciValue == null) this.aciValue = new ScheduleRowScroll(this); return this.aciValue; } }
-		private ScheduleAppointmentOwnerCollection abh { get { return this.owners; } }
+		private ScheduleRowScroll aci { get { if (this.aciValue == null) this.aciValue = new ScheduleRowScroll(this); return this.aciValue; } set { this.aciValue = value; } }
+		private ScheduleAppointmentOwner dropOwner;
+		/// The owner under the drop position (resource-aware drags).
+		private DropTarget abh { get { return new DropTarget(this.dropOwner); } }
 		private ScheduleAppointmentIndex appointmentIndex = new ScheduleAppointmentIndex();
 		private ImageMatrix imgMatrix;
 		private UIEffects uiEffects;
@@ -277,6 +290,7 @@ namespace Janus.Windows.Schedule
 		#endregion
 
 		#region hit tests
+		internal DateTime GetFirstVisibleTime(int row) { return this.currentDate.Date.AddMinutes(this.dayStartHour * 60 + row * this.minuteInterval); }
 		private DateTime HitTestDateTime(Point p) { return this.GetDate(p); }
 
 		/// The date (and time in day view) under a client point.
@@ -358,8 +372,8 @@ namespace Janus.Windows.Schedule
 		}
 
 		private void SetDropAction(object action) { }
-		private void SetDragPosition(Point p, ScheduleAppointmentOwner owner) { this.dragDate = this.GetDate(p); }
-		private void SetDragDate(DateTime date, ScheduleAppointmentOwner owner) { this.dragDate = date; this.Invalidate(); }
+		private void SetDragPosition(Point p, ScheduleAppointmentOwner owner) { this.dragDate = this.GetDate(p); this.dropOwner = owner; }
+		private void SetDragDate(DateTime date, ScheduleAppointmentOwner owner) { this.dragDate = date; this.dropOwner = owner; this.Invalidate(); }
 
 		/// A dragged or resized appointment was changed: the layout is redone.
 		private void UpdateAppointment(ScheduleAppointment app, object how) { this.appointmentsLayoutDirty = true; this.Invalidate(); }
@@ -421,6 +435,24 @@ namespace Janus.Windows.Schedule
 		private string O() { return this.GetOwnerMember(); }
 		private string P() { return this.GetRecurrenceInfoMember(); }
 		private string S() { return ""; }
+		#endregion
+
+		#region keyboard and editor helpers (Schedule.5)
+		/// Tab between appointments is not handled here; the key goes to the form.
+		private bool b(Keys key) { return false; }
+		/// Keys that only move the caret are handled by the caller.
+		private void a(Keys key) { }
+		/// The date next to (forward=false) or before (forward=true) a day column.
+		private DateTime a(bool previous, DayColumn column) { return column.GetDate().AddDays(previous ? -1 : 1); }
+		/// Removes the in-place editor from the Schedule's controls.
+		private void a(Control editor, bool remove) { if (remove && editor != null && this.Controls.Contains(editor)) this.Controls.Remove(editor); }
+		/// Whether the typed text may start an appointment (the ValidatingAppointmentText handlers run in the text setter).
+		private bool b(ScheduleAppointment appointment, string text) { return appointment != null; }
+		/// The edited text was written back to the appointment.
+		private void y(ScheduleAppointment appointment) { if (appointment != null) this.FireAppointmentChanged(appointment, AppointmentChange.Text); }
+		/// The header under the mouse (pop-up header appearance).
+		private JNSAJ hotHeader;
+		private void a(JNSAJ header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
 		#endregion
 
 		#region layouts

@@ -29,6 +29,9 @@ namespace Janus.Windows.Schedule
 		/// The Schedule draws no separate caption bar; the effects are kept for the resize grip.
 		internal void DrawCaption(Graphics g, UIEffects effects) { }
 
+		/// Allows (true) or hides (false) the vertical scroll bar.
+		internal void a(bool allowVertical) { this.AllowVerticalScrollbar = allowVertical; }
+
 		internal ScheduleScrollInfo GetScrollInfo() { return new ScheduleScrollInfo(this.verticalScroll); }
 
 		internal bool IsLayoutSuppressed() { return this.layoutSuppressed; }
