@@ -42,7 +42,11 @@ namespace Janus.Windows.Common
         /// <summary>
         /// Default group prefix
         /// </summary>
-		DefaultGroupPrefix
+		DefaultGroupPrefix,
+        /// <summary>
+        /// Case-insensitive comparison
+        /// </summary>
+		CompareIgnoreCase
 	}
 
 
