@@ -49,7 +49,7 @@ namespace Janus.Windows.Schedule
 			// rethrown.
 			try
 			{
-				OnBindingContextChanged();
+				OnBindingContextChanged(EventArgs.Empty);
 
 				// Object to track aparts which define recurrence exceptions.
 				ArrayList exceptions = null;
@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule
 
 						// An exception whose master cannot be found is turned into a plain
 						// appointment so it still shows.
-						app.GetStartTimeOfDay((RecurrenceException)null);
+						app.SetException(null);
 						app.recurrenceState = RecurrenceState.NotRecurring;
 					}
 				}
@@ -257,7 +257,7 @@ namespace Janus.Windows.Schedule
 				
 				this.appointmentsLayoutDirty = true;
                 this.filterApplied = true;
-                NotifyAppointmentsChanged((ScheduleAppointmentCollection)null, (ScheduleAppointment)null, EditType.None);
+                NotifyAppointmentsChanged();
 			}
 			// In case of errors clean up and rethrow.
 			catch (Exception error)

@@ -477,7 +477,7 @@ namespace Janus.Windows.Schedule
 						if (sa.startTime != date)
 						{
 							sa.c(true);
-							this.a(sa.appointmentCollection, sa, EditType.Change);
+							this.AppointmentCollectionAction(sa.appointmentCollection, sa, EditType.Change);
 						}
 					}
 				}
@@ -485,7 +485,7 @@ namespace Janus.Windows.Schedule
 				{
 					// A cancelled drop still flags the appointment and records a change edit.
 					sa.c(true);
-					this.a(sa.appointmentCollection, sa, EditType.Change);
+					this.AppointmentCollectionAction(sa.appointmentCollection, sa, EditType.Change);
 				}
 				this.appointmentsLayoutDirty = true;
 			}

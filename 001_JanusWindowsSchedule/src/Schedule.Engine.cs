@@ -104,7 +104,7 @@ namespace Janus.Windows.Schedule
 		private object scrollState;
 		private ArrayList dataColumns = new ArrayList();
 		private ScheduleFilterCondition conditionalFilter;
-		private ScheduleAppointment afk;
+		private IDisposable afk;
 		internal ScheduleAppointment RecurrentToBeDeleted;
 		internal bool IgnoreCollectionChange;
 		private bool loadingAppointments;
@@ -453,6 +453,31 @@ namespace Janus.Windows.Schedule
 		/// The header under the mouse (pop-up header appearance).
 		private JNSAJ hotHeader;
 		private void a(JNSAJ header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
+		#endregion
+
+		#region data binding helpers (Schedule.7, Schedule.9)
+		/// Reads the appointments of the bound list again.
+		private void LoadAppointments() { this.RefreshData(); }
+		/// Wires a currency manager: it becomes the list the appointments are read from.
+		private void a(CurrencyManager manager) { this.currencyManager = manager; this.ListManager = manager; }
+		/// A row was added to the bound list.
+		private void b(int index) { if (index >= 0) this.AddAppointmentFromSource(index); }
+		/// The data source is being cleared (true) or replaced (false): pending edits end.
+		private void c(bool clearing) { if (clearing) this.appointmentIndex.Clear(); }
+		/// Area styles changed: cached style objects are dropped.
+		private void c() { this.Invalidate(); }
+		/// Relayout of the day view before a typed character starts an appointment.
+		private void a(Graphics g) { this.UpdateLayout(g); }
+		/// Scrolls so that a time row (relative to the first visible one) shows.
+		private void EnsureVisible(int row) { if (this.verticalScroll != null) this.SetVScrollValues(this.verticalScroll.Minimum, this.verticalScroll.Maximum, this.verticalScroll.LargeChange, Math.Max(this.verticalScroll.Minimum, row)); }
+		private void InitializeAppointmentEditing(DateRange range) { this.selectionRange = range; this.Invalidate(); }
+		private void InitializeAppointmentEditing(AppointmentRenderer element) { this.InitializeAppointmentEditing(element, element != null && element.Appointment != null ? element.Appointment.Text : ""); }
+		private void SelectRange(DateTime start, DateTime end) { this.SelectRange(new DateRange(start, end)); }
+		private void Update(Graphics g) { this.Update(); }
+		private void OnMouseMove(int x, int y) { this.OnMouseMove(new MouseEventArgs(MouseButtons.None, 0, x, y, 0)); }
+		/// The workWeek flag of a day.
+		private ScheduleDayOfWeek a(DayOfWeek day) { return (ScheduleDayOfWeek)(1 << (int)day); }
+		internal void SaveLayoutFile(JanusLayoutWriter writer, PersistenceMode mode) { this.Layout(writer, mode); }
 		#endregion
 
 		#region layouts
