@@ -134,7 +134,7 @@ Partial Public Class frmReportWizard
 
     End Sub
 
-    Private Sub grdStatus_EditingCell(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.EditingCellEventArgs)
+    Private Sub grdStatus_EditingCell(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.EditingCellEventArgs) Handles grdStatus.EditingCell, grdstatusChangedTo.EditingCell, grdHouseTypes.EditingCell, grdSalespeople.EditingCell, grdMainContact.EditingCell, grdBanks.EditingCell
         'only allow boolean data to be edited & only on buttons/checkboxes mapping to field next to items in list
         'of Properties/People/Presentations/Additional Options
         'user should only be able to check/uncheck (edit) the option, otherwise this is a read only datagrid
@@ -472,5 +472,133 @@ Partial Public Class frmReportWizard
 
         End If
     End Sub
+
+    ''' <summary>
+    ''' Finish runs the report from any step: the step shown is saved first, as Next would save it.
+    ''' </summary>
+    Private Sub cmdFinish_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFinish.Click
+        SaveTab(uiTabReportControl.SelectedTab.Index)
+        FinishReport()
+    End Sub
+
+    ''' <summary>
+    ''' Moves the progress bar one step a second while a report is made; past its end it starts
+    ''' again, as the length of the run is not known.
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        ProgressBarValue = (ProgressBarValue + 1) Mod (progressBar.Maximum + 1)
+        progressBar.Value = ProgressBarValue
+    End Sub
+
+#Region "Check all / uncheck all"
+    Private Sub cmdCheckAllType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllType.Click
+        GridEx.CheckAllInGridex(grdTypes, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllType.Click
+        GridEx.UnCheckAllInGridex(grdTypes, "Include?")
+    End Sub
+    Private Sub cmdCheckAllHouseTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllHouseTypes.Click
+        GridEx.CheckAllInGridex(grdHouseTypes, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllHouseTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllHouseTypes.Click
+        GridEx.UnCheckAllInGridex(grdHouseTypes, "Include?")
+    End Sub
+    Private Sub cmdCheckAllStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllStatus.Click
+        GridEx.CheckAllInGridex(grdStatus, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllStatus.Click
+        GridEx.UnCheckAllInGridex(grdStatus, "Include?")
+    End Sub
+    Private Sub cmdCheckAllStatusChangedTo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllStatusChangedTo.Click
+        GridEx.CheckAllInGridex(grdstatusChangedTo, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllStatusChangedTo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllStatusChangedTo.Click
+        GridEx.UnCheckAllInGridex(grdstatusChangedTo, "Include?")
+    End Sub
+    Private Sub cmdCheckAllSalespeople_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllSalespeople.Click
+        GridEx.CheckAllInGridex(grdSalespeople, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllSalespeople_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllSalespeople.Click
+        GridEx.UnCheckAllInGridex(grdSalespeople, "Include?")
+    End Sub
+    Private Sub cmdCheckAllMainContact_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllMainContact.Click
+        GridEx.CheckAllInGridex(grdMainContact, "Include?")
+    End Sub
+    Private Sub cmdUnCheckAllMainContact_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUnCheckAllMainContact.Click
+        GridEx.UnCheckAllInGridex(grdMainContact, "Include?")
+    End Sub
+    Private Sub cmdCheckAllBanks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllBanks.Click
+        GridEx.CheckAllInGridex(grdBanks, "Include?")
+    End Sub
+    Private Sub cmdUnCheckAllBanks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUnCheckAllBanks.Click
+        GridEx.UnCheckAllInGridex(grdBanks, "Include?")
+    End Sub
+    Private Sub cmdCheckAllSates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllSates.Click
+        GridEx.CheckAllInGridex(grdStates, "Include?")
+    End Sub
+    Private Sub cmdUnCheckAllSates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUnCheckAllSates.Click
+        GridEx.UnCheckAllInGridex(grdStates, "Include?")
+    End Sub
+    Private Sub cmdCheckAllUsers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllUsers.Click
+        GridEx.CheckAllInGridex(grdUsers, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllUsers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllUsers.Click
+        GridEx.UnCheckAllInGridex(grdUsers, "Include?")
+    End Sub
+    Private Sub cmdUncheckAllPhotos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUncheckAllPhotos.Click
+        GridEx.UnCheckAllInGridex(grdPhotos, "Include?")
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' The statuses offered follow the transaction types checked. The designer checks all three
+    ''' before the criteria exist, so nothing reloads until the wizard has opened.
+    ''' </summary>
+    Private Sub chkDealType_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBrokerage.CheckedChanged, chkFinancing.CheckedChanged, chkLeasing.CheckedChanged
+        If FirstLoad Then Exit Sub
+        myReportCriteria.brokerageSelected = chkBrokerage.Checked
+        myReportCriteria.financingSelected = chkFinancing.Checked
+        myReportCriteria.leasingSelected = chkLeasing.Checked
+        LoadDealStatus()
+    End Sub
+
+    ''' <summary>
+    ''' The user list counts only for someone else's contacts (SaveTab reads it only then), so it
+    ''' and its buttons can be used only with that option.
+    ''' </summary>
+    Private Sub optContacts_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optAllContacts.CheckedChanged, optMyContacts.CheckedChanged, optOthersContacts.CheckedChanged
+        grdUsers.Enabled = optOthersContacts.Checked
+        cmdCheckAllUsers.Enabled = optOthersContacts.Checked
+        cmdUncheckAllUsers.Enabled = optOthersContacts.Checked
+    End Sub
+
+#Region "Saved report criteria"
+    ''' <summary>
+    ''' Load and Delete work on the saved criteria chosen in the list, so they are usable only
+    ''' while one is chosen.
+    ''' </summary>
+    Private Sub cmbReportCriteria_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbReportCriteria.SelectedIndexChanged
+        cmdLoadMacro.Enabled = cmbReportCriteria.SelectedIndex >= 0
+        cmdDeleteMacro.Enabled = cmbReportCriteria.SelectedIndex >= 0
+    End Sub
+
+    ''' <summary>
+    ''' Runs the report with the chosen saved criteria; their name is kept, so finishing updates
+    ''' that saved record.
+    ''' </summary>
+    Private Sub cmdLoadMacro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLoadMacro.Click
+        objReport = New SRBusinessLogic.SRBLReports
+        myReportCriteria = objReport.GetReportCriteria(CInt(Val(ComboBox.GetComboSelectionValue(cmbReportCriteria) & "")))
+        txtReportCriteria.Text = myReportCriteria.ReportCriteriaName
+        FinishReport()
+    End Sub
+
+    Private Sub cmdDeleteMacro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDeleteMacro.Click
+        If [Global].MsgBoxes.Delete() <> MsgBoxResult.Yes Then Exit Sub
+        objReport = New SRBusinessLogic.SRBLReports
+        objReport.DeleteReportCriteria(CLng(Val(ComboBox.GetComboSelectionValue(cmbReportCriteria) & "")))
+        PopulateReportCriteria()
+    End Sub
+#End Region
 
 End Class
