@@ -1517,7 +1517,7 @@ namespace Janus.Windows.Schedule
 		/// Draws the top and bottom lines, and draws the side lines only for the bounds that exist.
 		/// It returns the inside area, with 1 px removed for each line that was drawn.
 		/// </summary>
-		private Rectangle DrawBorder(Graphics graph)
+		internal Rectangle DrawBorder(Graphics graph)
 		{
 			Pen pen = this.borderPen;
 			Rectangle rectangle = this.Bounds;

@@ -55,7 +55,7 @@ namespace Janus.Windows.Schedule
                     }
                 }
 
-                editor.BorderStyle = BorderStyle.None;
+                editor.BorderStyle = System.Windows.Forms.BorderStyle.None;
             }
             catch (Exception e2)
             {

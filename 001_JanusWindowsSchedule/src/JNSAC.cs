@@ -95,7 +95,7 @@ namespace Janus.Windows.Schedule
 			this.Controls.Add(solteza_vTextbox);
 			// AutoSize is turned off so the text box can take any bounds OnResize gives it.
 			solteza_vTextbox.AutoSize = false;
-			solteza_vTextbox.BorderStyle = BorderStyle.None;
+			solteza_vTextbox.BorderStyle = System.Windows.Forms.BorderStyle.None;
 			solteza_vTextbox.Location = new Point(0, 0);
 			solteza_vTextbox.Multiline = true;
 			solteza_vTextbox.Name = "solteza_vTextbox";
@@ -116,7 +116,7 @@ namespace Janus.Windows.Schedule
 			solteza_vTextbox.SelectionStart = solteza_vTextbox.Text.Length ;
 			solteza_vTextbox.ScrollToCaret();
 			
-			JNSAD.SetTextBoxCapitalization(solteza_vTextbox) ;
+			solteza_vTextbox.CharacterCasing = CharacterCasing.Normal;
 		}
 	
 		/// <summary>

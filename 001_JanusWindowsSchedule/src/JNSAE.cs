@@ -860,7 +860,7 @@ namespace Janus.Windows.Schedule
                 {
                     flag = true;
                 }
-                this.schedule.DrawVisualThemesElement(formGraphics, drawBounds, flag, pressed, enabled);
+                this.schedule.DrawVisualThemesElement(formGraphics, drawBounds);
             }
 
             if (isDisposable)

@@ -98,7 +98,6 @@ namespace Janus.Windows.Schedule
                     {
                         this.schedule.View = ScheduleView.DayView;
                         this.schedule.Date = this.date;
-                        this.schedule.ViewChanged = true;
                     }
                 }
                 else

@@ -1169,7 +1169,7 @@ namespace Janus.Windows.Schedule
 				return;
 
 			if (vs == VisualStyle.Office2003)
-				br = new LinearGradientBrush(rc, ags.p, ags.q, 0);
+				br = new LinearGradientBrush(rc, ags.p, ags.q, 0f);
 			
 			else
 				br = ags.a(rc, 0);

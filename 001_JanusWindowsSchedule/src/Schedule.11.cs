@@ -531,7 +531,7 @@ namespace Janus.Windows.Schedule
 							// here. Active days use the brush owned by the style.
 							if (monthArea.IsInRange())
 							{
-								brushForeColor = newStyle.GetBackgroundBrush(this.ForeColor);
+								brushForeColor = new SolidBrush(this.ForeColor);
 								if (brushForeColor != null)
 									grfx.DrawString(
 									monthArea.GetDayText(),

@@ -1257,7 +1257,7 @@ namespace Janus.Windows.Schedule
 
 				if (calendar != null)
 				{
-					calendar.needsRefresh = true;
+					calendar.Invalidate();
 					calendar.Invalidate();
 				}
 

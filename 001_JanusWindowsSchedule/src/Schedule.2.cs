@@ -141,8 +141,6 @@ namespace Janus.Windows.Schedule
 					return true;
 				case ControlSupportedFeature.RowSelectorAsCheckBox:
 					return true;
-				case ControlSupportedFeature.GridEXForeignStyles:
-					return true;
 				default:
 					return false;
 			}
@@ -221,7 +219,7 @@ namespace Janus.Windows.Schedule
 
 		IJanusFilterCondition IJanusFieldOwner.FilterCondition
 		{
-			get { return this.filterCondition; }
+			get { return this.filterCondition as IJanusFilterCondition; }
 
 			// The value is cast to IFilterCondition, so other implementations throw
 			// InvalidCastException.
@@ -830,7 +828,7 @@ namespace Janus.Windows.Schedule
 					}
 					else if (view == ScheduleView.DayView)
 					{
-						dates._updateResult(currentDate);
+						dates._updateResult();
 						CreateDayArea();
 					}
 

@@ -372,7 +372,7 @@ namespace Janus.Windows.Schedule
             {                
                 // Only days in WorkWeek are kept, so zf can have gaps and can hold fewer than
                 // seven days. The Contains check prevents duplicates.
-                if ((GetDay(d.DayOfWeek) & WorkWeek) == 0
+                if ((a(d.DayOfWeek) & WorkWeek) == 0
                     || dates.Contains(d.Date))
                     continue;
                 dates.Add(d);
@@ -388,7 +388,7 @@ namespace Janus.Windows.Schedule
         {
         	if(view == ScheduleView.DayView)
 	            foreach(DateTime d in dates)            
-	                if ((GetDay(d.DayOfWeek) & WorkWeek) == 0)                    
+	                if ((a(d.DayOfWeek) & WorkWeek) == 0)                    
 	                    return false;            
             return false;
         }

@@ -507,7 +507,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    num = this.GetDayIndex(this.firstDayOfWeek);
+                    num = this.GetDay(this.firstDayOfWeek);
                 }
                 int num2 = 7;
                 if (day_of_week > num)
@@ -918,7 +918,7 @@ namespace Janus.Windows.Schedule
                 // height num7 and layout returns to the top of the next column. Saturday is
                 // excluded so that Sunday still stacks under it in the same column.
                 if (bounds.Bottom + num13 > this.GetClientBottom()) {
-                    appointmentCalendarItem.Bounds.Height += num7;
+                    { Rectangle cb = appointmentCalendarItem.Bounds; cb.Height += num7; appointmentCalendarItem.Bounds = cb; }
                     if (current.DayOfWeek != DayOfWeek.Saturday) {
                         num12 += num5;
                         num3 = num4;

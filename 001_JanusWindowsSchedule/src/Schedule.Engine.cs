@@ -225,7 +225,7 @@ namespace Janus.Windows.Schedule
 			return 0;
 		}
 		private void SetScheduleItemPosInfo(object info) { this.appointmentItems.Clear(); this.appointmentsLayoutDirty = true; }
-		private void AddViewableAppointment(object appointment, DateTime startDate, int position, int duration, Rectangle ownerRect) { }
+		private void AddViewableAppointment(object appointment, DateTime startDate, int position, int duration, object ownerArea) { }
 		#endregion
 
 		#region painting
@@ -478,6 +478,18 @@ namespace Janus.Windows.Schedule
 		/// The workWeek flag of a day.
 		private ScheduleDayOfWeek a(DayOfWeek day) { return (ScheduleDayOfWeek)(1 << (int)day); }
 		internal void SaveLayoutFile(JanusLayoutWriter writer, PersistenceMode mode) { this.Layout(writer, mode); }
+		#endregion
+
+		#region renderer hand-offs
+		/// A double click on an appointment box: the in-place editor opens on it.
+		internal void x(ScheduleAppointment appointment) { if (appointment != null) this.InitializeAppointmentEditing(this.FindRenderer(appointment)); }
+		/// A drag of an appointment box starts at the given date and mouse position.
+		internal void a(ScheduleAppointment appointment, DateTime date, Point mouseDown)
+		{
+			this.draggedAppointment = appointment;
+			this.dragDate = date;
+			if (this.dragTimer != null) this.dragTimer.Start();
+		}
 		#endregion
 
 		#region layouts

@@ -124,7 +124,7 @@ namespace Janus.Windows.Schedule
 		private bool allowAppointmentAutoSize;
 		private bool animated;
 		private bool applyCurrentThemeOnAppointmentsCheckboxes;
-		private bool copyAppointmentWhileDragging;
+		internal bool copyAppointmentWhileDragging;
 		private int visibleMinutes;
 		private int visibleHours = 24;
 		private int currentPanel = -1;

@@ -268,7 +268,7 @@ namespace Janus.Windows.Schedule
                     s = owner.Schedule;
 
                 if (s == null && field != null)
-                    return field.Schedule;
+                    return field;
                 else
                     return s;
             }

@@ -918,7 +918,7 @@ namespace Janus.Windows.Schedule
 				}
 				if(cellBounds.Bottom + cellHeight > printBounds.Bottom)
 				{
-					printDay.CellBounds.Height += heightRemainder;
+					{ Rectangle cb = printDay.CellBounds; cb.Height += heightRemainder; printDay.CellBounds = cb; }
 					if(printDay.GetDate().DayOfWeek != DayOfWeek.Saturday)
 					{
 						left += columnWidth;
@@ -1045,7 +1045,7 @@ namespace Janus.Windows.Schedule
 					cellRect.Width -= 1;
 					if(grayShading)
 					{
-						foreBrush = dayStyle.GetBackgroundBrush(schedule.ForeColor);
+						foreBrush = new SolidBrush(schedule.ForeColor);
 						if(foreBrush != null)
 							g.DrawString(day.GetDayText(), dayStyle.GetFont(MonthFont), foreBrush, cellRect, format);
 					}
@@ -1698,7 +1698,7 @@ namespace Janus.Windows.Schedule
 					firstDay = 2;
 				}
 				else
-					firstDay = schedule.GetDayNumber(schedule.FirstDayOfWeek);
+					firstDay = schedule.GetDay(schedule.FirstDayOfWeek);
 				if(startDay > firstDay)
 					offset = startDay - firstDay;
 				else if(startDay == firstDay)

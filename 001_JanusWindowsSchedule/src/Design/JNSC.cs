@@ -364,7 +364,7 @@ namespace Janus.Windows.Schedule.Design
 			ScheduleField[] items = new ScheduleField[objects.Count];
 			objects.CopyTo(items);
 			foreach (ScheduleField item in items)
-				item.Collection = null;
+				item.collection = null;
 			coll.AddRange(items);
 
 			((ISupportInitialize)coll.Schedule).EndInit();
@@ -383,7 +383,7 @@ namespace Janus.Windows.Schedule.Design
             WorkingHourException[] items = new WorkingHourException[objects.Count];
             objects.CopyTo(items);
             foreach (WorkingHourException item in items)
-                item.Collection = null;
+                item.m_collection = null;
             coll.AddRange(items);
             return true;
         }

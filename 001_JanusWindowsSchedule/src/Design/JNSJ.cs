@@ -244,7 +244,7 @@ namespace Janus.Windows.Schedule.Design
 						// the control first shows.
 						_currentControl.Schedule = _context;
 						_currentControl.SelectTab += new EventHandler( OnSelectTab );
-						( (TabPage)tabs.SelectedTab ).Controls.Add( _currentControl );
+						( (TabPage)tabs.SelectedTab ).Controls.Add( (Control)_currentControl );
 					}
 				}
 			}

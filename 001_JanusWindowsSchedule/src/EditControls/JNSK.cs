@@ -18,6 +18,14 @@ namespace Janus.Windows.Schedule.EditControls
          SetStyle( ControlStyles.DoubleBuffer | ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint | ControlStyles.ResizeRedraw, true );
       }
 
+      // The text both ends of the range start with.
+      private static string CommonPrefix( string a, string b )
+      {
+         int n = 0;
+         while ( n < a.Length && n < b.Length && a[n] == b[n] ) n++;
+         return a.Substring( 0, n );
+      }
+
       private ScheduleFilterCondition _filterStart;
       private ScheduleFilterCondition _filterEnd;
 
@@ -104,7 +112,7 @@ namespace Janus.Windows.Schedule.EditControls
                if ( _filterEnd != _filterStart )
                {
                   bool tex = false;
-                  string prefix = _filterStart.IsMatch( _filterEnd, ref tex );
+                  string prefix = CommonPrefix( _filterStart.ToString(), _filterEnd.ToString() );
                   string wild = _filterEnd.ToString();
                   // Range starts after the shared prefix and is as long as the end text. For a
                   // 3-char prefix and 4-char end text, characters 3 to 6 are highlighted.
