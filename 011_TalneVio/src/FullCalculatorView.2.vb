@@ -348,6 +348,61 @@ Partial Public Class FullCalculatorView
     End Sub
 #End Region
 
+#Region "Clear"
+    ''' <summary>
+    ''' Clears the inputs of the three sections (income and expenses, value and loan, ROI), as the
+    ''' single-section views each clear theirs; derived fields follow through the ValueChanged
+    ''' chains. Cap rate and LTV become the inputs again.
+    ''' </summary>
+    Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
+        txtRentalIncome.Text = ""
+        txtOtherIncome.Text = ""
+        txtVacancyPercent.Text = ""
+        txtVacancyDollars.Text = ""
+        txtEffectiveGrossIncome.Text = ""
+        txtManagementExpensePercent.Text = ""
+        txtManagementExpenseDollars.Text = ""
+        txtOtherExpenses.Text = ""
+        txtReplacementReserve.Text = ""
+        txtTotalReserveAndExpenses.Text = ""
+        txtNOIAfterRR.Text = ""
+        txtNOIBeforeRR.Text = ""
+
+        optCapRate.Checked = True
+        txtCapRate.Text = ""
+        txtPrice.Text = ""
+        optLTV.Checked = True
+        txtLTV.Text = ""
+        txtLoanAmount.Text = ""
+        txtTerm.Text = ""
+        cmbAmortization.Text = ""
+        txtInterestRate.Text = ""
+
+        txtROIPurchasePrice.Text = ""
+        txtROIClosingCostPercent.Text = ""
+        txtROIClosingCostDollars.Text = ""
+        txtROILoanAmount.Text = ""
+        txtROINOI.Text = ""
+        txtROIMonthlyPI.Text = ""
+        txtROIAnnualPI.Text = ""
+
+        ' The TI and LC details are kept only on propfin (which may not be assigned yet), so they
+        ' are cleared there and saved empty with the fields above.
+        If Not propfin Is Nothing Then
+            propfin.PropertyFinancialsTIDollars = ""
+            propfin.PropertyFinancialsTIDollarsPerSqFt = ""
+            propfin.PropertyFinancialsTIDollarsPerUnit = ""
+            propfin.PropertyFinancialsTISqFt = ""
+            propfin.PropertyFinancialsTIUnits = ""
+            propfin.PropertyFinancialsLCDollars = ""
+            propfin.PropertyFinancialsLCDollarsPerSqFt = ""
+            propfin.PropertyFinancialsLCDollarsPerUnit = ""
+            propfin.PropertyFinancialsLCSqFt = ""
+            propfin.PropertyFinancialsLCUnits = ""
+        End If
+    End Sub
+#End Region
+
 #Region "Mark Calculator To Save"
     ''' <summary>
     ''' Any change to an input field or option ticks the save box. The ROI input fields are in this
