@@ -14,6 +14,8 @@ namespace Janus.Windows.Schedule
 			this.list = new ArrayList() ;
 		}
 		
+		internal DayColumn GetAt(int index) { return this[index]; }
+
 		public void Add(DayColumn time)
 		{
 			// The item's width is overwritten with its position in the list when it is added.

@@ -1104,7 +1104,7 @@ namespace Janus.Windows.Schedule
 			// to be rebuilt.
 			if (ownerTextEditor != null)
 			{
-				ownerTextEditor.EndEdit();
+				ownerTextEditor.Dispose();
 				ownerTextEditor = null;
 			}
 

@@ -96,7 +96,7 @@ namespace Janus.Windows.Schedule
 		private ImageMatrix imgMatrix;
 		private UIEffects uiEffects;
 		private Form textEditor;
-		private JNSAD ownerTextEditor;
+		private JNSAC ownerTextEditor;
 		private ScheduleOwnerBinding ownerBinding;
 		private IDisposable monthAreaForTooltip;
 		private PendingRecurringDeletion deletingRecAppointment;

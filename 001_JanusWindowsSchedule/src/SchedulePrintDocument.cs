@@ -1176,7 +1176,7 @@ namespace Janus.Windows.Schedule
 			}
 			if(grayShading)
 			{
-				Brush foreBrush = headerStyle.GetBackgroundBrush(schedule.ForeColor);
+				Brush foreBrush = new SolidBrush(schedule.ForeColor);
 				if(foreBrush != null)
 					g.DrawString(text, this.ResolveHeaderFont(headerStyle), foreBrush, headerPlacement, format);
 			}

@@ -1,0 +1,70 @@
+using System;
+using System.Collections;
+using System.Drawing;
+
+namespace Janus.Windows.Schedule
+{
+	// The print document's layout steps its drawing code calls: all-day boxes queued and placed per
+	// day, the per-view and month preparations. They reuse the day-view and week-view preparation
+	// that exist (PreparePrintDayView, PrepareWeekView, PrepareAllDayAppointments).
+	public partial class SchedulePrintDocument
+	{
+		private const int AllDayBoxHeight = 18;
+
+		/// An all-day box that overlaps the day goes to the list LayoutDay places.
+		private void QueueAllDayAppointment(AppointmentRenderer box, DayColumn day)
+		{
+			if (this.allDayAppointments == null)
+				this.allDayAppointments = new ArrayList();
+			this.allDayAppointments.Add(box);
+			this.allDayCount++;
+		}
+
+		/// Places the queued all-day boxes, one row each, starting at the day (or the box's start).
+		private void LayoutDay(Graphics g, DayColumn day)
+		{
+			if (this.allDayAppointments == null)
+				return;
+			int row = 0;
+			foreach (AppointmentRenderer box in (ArrayList)this.allDayAppointments.Clone())
+			{
+				DateTime start = day != null ? day.GetDate() : box.Appointment.StartTime.Date;
+				Rectangle r = box.Bounds;
+				box.Bounds = new Rectangle(r.Left, this.printBounds.Top + row * AllDayBoxHeight, r.Width, AllDayBoxHeight);
+				this.LayoutAllDayAppointment(box, start, day);
+				row++;
+			}
+		}
+
+		/// The width and left edge of an all-day box on its row.
+		private void SetAllDayBounds(AppointmentRenderer box, int width, bool startsHere, bool endsHere, int left)
+		{
+			Rectangle r = box.Bounds;
+			int height = r.Height > 0 ? r.Height : AllDayBoxHeight;
+			box.Bounds = new Rectangle(left, r.Top, Math.Max(0, width), height);
+		}
+
+		/// The all-day appointments of one printed day column.
+		private void PrepareDayViewContent(DayColumn day)
+		{
+			this.PrepareAllDayAppointments(null, day);
+		}
+
+		/// Several days on one page: the day view is laid out once for all columns.
+		private void PreparePerView(Graphics g)
+		{
+			this.PreparePrintDayView(g);
+		}
+
+		/// Month pages are laid out week row by week row, as the week view is.
+		private void PrepareMonthView(Graphics g)
+		{
+			this.PrepareWeekView(g);
+		}
+
+		/// Week appointments are placed when each day cell is drawn.
+		private void PrepareWeekAppointments()
+		{
+		}
+	}
+}
