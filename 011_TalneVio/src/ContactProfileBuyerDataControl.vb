@@ -1,0 +1,155 @@
+#Region "Imports"
+
+Imports TalneVio.[Global]
+Imports FenriLio.Enums
+
+#End Region
+
+''' <summary>
+''' The buyer profile's buttons and range fields, as the investor profile has them: the calculator
+''' of the view shown, the 1031 exchange fields, the choosers of states, cities, neighborhoods,
+''' property types and styles of home, and the From/To range checks.
+''' </summary>
+Partial Public Class ContactProfileBuyerDataControl
+    Inherits ContactProfileDataControl
+
+    Private Sub cmdCalc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
+
+        ' The calculator matches the current view; any other view value opens nothing.
+        Select Case DealTypeViewUC
+            Case eABookProfileDealViewTypes.eCommercial
+                CPBuyerInvestorComCalcForm.OpenForm(Me.ContactForm, Profile, Me)
+            Case eABookProfileDealViewTypes.eResidential
+                CPBuyerInvestorResCalcForm.OpenForm(Me.ContactForm, Profile, Me)
+        End Select
+
+    End Sub
+
+    Private Sub chkNeeds1031_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkNeeds1031.CheckedChanged
+
+        If chkNeeds1031.Checked = True Then
+            chkNeeds1031.Text = "Needs 1031 By"
+            txt1031Date.Visible = True
+            lbl1031Amount.Visible = True
+            txt1031Amount.Visible = True
+            chkNeeds1031.Left = 10
+        Else
+            chkNeeds1031.Text = "Needs 1031"
+            txt1031Date.Visible = False
+            ' The date and amount are cleared, so an unchecked 1031 keeps no hidden values.
+            txt1031Date.BindableValue = txt1031Date.NullValue
+            lbl1031Amount.Visible = False
+            txt1031Amount.Visible = False
+            txt1031Amount.Text = ""
+            chkNeeds1031.Left = 144
+        End If
+
+    End Sub
+
+    Private Sub cmdStylesOfHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStylesOfHome.Click
+
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType ORDER BY PropHouseType", False)
+        ' The chooser works on a copy, which then replaces the grid's data source.
+        Dim displaysource As DataTable = gexStylesOfHome.DataSource.copy
+        frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Styles of Home", False, False, "", "", False, False, False, "", False, "")
+        gexStylesOfHome.DataSource = displaysource
+        gexStylesOfHome.Refetch()
+
+    End Sub
+
+    Private Sub cmdPropertyTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPropertyTypes.Click
+
+        ' Commercial lists every classification whose class type is not 1, residential only class
+        ' type 1.
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1 ORDER BY PropertyClassificationType", False)
+        Dim displaysource As DataTable = gexPropertyTypes.DataSource.copy
+        frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Property Types", False, False, "", "", False, False, False, "", False, "")
+        gexPropertyTypes.DataSource = displaysource
+        gexPropertyTypes.Refetch()
+
+    End Sub
+
+    Private Sub cmdStates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStates.Click
+
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState ORDER BY StateCode", False)
+        Dim displaysource As DataTable = gexStates.DataSource.copy
+        frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "States", False, False, "", "", False, False, False, "", False, "")
+        Dim StateList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(displaysource, "HiddenUC", False, "", False, ",", False)
+        Dim CityList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
+        Dim SQLUpdate As String = ""
+        If StateList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "StateUC IN(" & SafeUCList(StateList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
+        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "CityUC IN(" & SafeUCList(CityList) & ")")
+        ' A state stays listed if it was picked or if a city still chosen belongs to it.
+        gexStates.DataSource = Functions.Data.GetDataTable("SELECT DISTINCT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState LEFT JOIN tblCity ON tblState.StateUC=tblCity.StateUC_FK WHERE " & IIf(SQLUpdate = "", "StateUC=-1", SQLUpdate) & " ORDER BY Coalesce(StateCode, '') + '-' + Coalesce(State, '')", False)
+        gexStates.Refetch()
+
+    End Sub
+
+    Private Sub cmdCities_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCities.Click
+
+        Dim stateuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexStates.DataSource, "HiddenUC", False, "", False, ",", False)
+        ' Cities are offered only for the chosen states.
+        If stateuclist = "" Then MsgBoxes.StandardWarning("You must choose States, before you are able to choose Cities!", "TalneVio") : Return
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE StateUC_FK IN(" & SafeUCList(stateuclist) & ") ORDER BY City", False)
+        Dim displaysource As DataTable = gexCities.DataSource.copy
+        frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Cities", False, False, "", "", False, False, False, "", False, "")
+        ' A city stays listed if it was picked or if a neighborhood still chosen belongs to it.
+        Dim CityList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(displaysource, "HiddenUC", False, "", False, ",", False)
+        Dim NeighborhoodList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexNeighborhoods.DataSource, "HiddenUC", False, "", False, ",", False)
+        Dim SQLUpdate As String = ""
+        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "CityUC IN(" & SafeUCList(CityList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
+        If NeighborhoodList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "NeighborhoodUC IN(" & SafeUCList(NeighborhoodList) & ")")
+        gexCities.DataSource = Functions.Data.GetDataTable("SELECT DISTINCT CityUC as HiddenUC, City as Display FROM tblCity LEFT JOIN tblNeighborhood ON tblCity.CityUC=tblNeighborhood.CityUC_FK WHERE " & IIf(SQLUpdate = "", "CityUC=-1", SQLUpdate) & " ORDER BY City", False)
+        gexCities.Refetch()
+
+    End Sub
+
+    Private Sub cmdNeighborhoods_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNeighborhoods.Click
+
+        Dim cityuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
+        ' Neighborhoods are offered only for the chosen cities.
+        If cityuclist = "" Then MsgBoxes.StandardWarning("You must choose Cities, before you are able to choose Neighborhoods!", "TalneVio") : Return
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE CityUC_FK IN(" & SafeUCList(cityuclist) & ") ORDER BY Neighborhood", False)
+        Dim displaysource As DataTable = gexNeighborhoods.DataSource.copy
+        frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Neighborhoods", False, False, "", "", False, False, False, "", False, "")
+        gexNeighborhoods.DataSource = displaysource
+        gexNeighborhoods.Refetch()
+
+    End Sub
+
+    ''' <summary>
+    ''' Each From/To pair is checked from both sides; cancelling keeps the focus in the field until
+    ''' the pair is consistent.
+    ''' </summary>
+    Private Sub txtPriceFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceFrom.Validating
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
+    End Sub
+    Private Sub txtPriceTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceTo.Validating
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
+    End Sub
+    Private Sub txtPricePerSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtFrom.Validating
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
+    End Sub
+    Private Sub txtPricePerSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtTo.Validating
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
+    End Sub
+    Private Sub txtSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtFrom.Validating
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
+    End Sub
+    Private Sub txtSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtTo.Validating
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
+    End Sub
+
+    'Keeps only the whole numbers of a comma separated key list, so the list is safe to put in an IN clause
+    Private Shared Function SafeUCList(ByVal uclist As String) As String
+        Dim items As New ArrayList
+        For Each item As String In (uclist & "").Split(","c)
+            Dim uc As Long
+            If Long.TryParse(item.Trim(), uc) Then items.Add(uc.ToString())
+        Next
+        ' "-1" keeps the IN clause valid when nothing parses.
+        If items.Count = 0 Then Return "-1"
+        Return String.Join(",", CType(items.ToArray(GetType(String)), String()))
+    End Function
+
+End Class
