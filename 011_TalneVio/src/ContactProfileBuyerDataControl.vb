@@ -13,6 +13,18 @@ Imports FenriLio.Enums
 Partial Public Class ContactProfileBuyerDataControl
     Inherits ContactProfileDataControl
 
+    ''' <summary>
+    ''' The base constructor builds only the base's own components; the buyer's controls, and with
+    ''' them the handlers below, come from this class's InitializeComponent.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
     Private Sub cmdCalc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
 
         ' The calculator matches the current view; any other view value opens nothing.
