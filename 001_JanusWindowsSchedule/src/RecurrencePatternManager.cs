@@ -203,7 +203,7 @@ namespace Janus.Windows.Schedule
                     switch (pattern.RecurrenceType)
                     {
                         case RecurrenceType.Daily:
-                            if (pattern.DailyRecurrenceMode == DailyRecurrenceMode.EveryDay)
+                            if (pattern.DailyRecurrenceMode == DailyRecurrenceMode.EveryDay || pattern.DailyRecurrenceMode == DailyRecurrenceMode.UseInterval)
                             {
                                 // With Every N days, occurrence k lies (k-1)*Interval days after
                                 // the start. For example, 3 occurrences every 2 days end 4 days
@@ -727,7 +727,7 @@ namespace Janus.Windows.Schedule
         internal bool InDailyRecurrenceRange(DateTime tempDate, DateTime patternEndDate)
         {
             if (tempDate >= pattern.PatternStartDate && tempDate <= patternEndDate)
-                if (pattern.DailyRecurrenceMode == DailyRecurrenceMode.EveryDay)
+                if (pattern.DailyRecurrenceMode == DailyRecurrenceMode.EveryDay || pattern.DailyRecurrenceMode == DailyRecurrenceMode.UseInterval)
                 {
                     // Uses whole days since the start, so Interval must be non-zero.
                     if ((int)tempDate.Subtract(pattern.PatternStartDate).TotalDays % pattern.Interval == 0)
