@@ -18,6 +18,7 @@ if [ -z "${DISPLAY:-}" ]; then
   exec 3< <(Xvfb -displayfd 1 -screen 0 1280x1024x24 2>/dev/null) ; pids+=($!)
   read -r -t 10 display <&3
   export DISPLAY=":$display"
+  for _ in $(seq 1 50); do [ -S "/tmp/.X11-unix/X$display" ] && break; sleep 0.1; done
 fi
 [ -f stubs/setup-test-services.sh ] && source stubs/setup-test-services.sh
 trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done' EXIT
