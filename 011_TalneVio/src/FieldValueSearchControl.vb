@@ -1,10 +1,10 @@
 Imports System.Windows.Forms
-Imports TalneVio.FenriLio.Enums
-Imports TalneVio.ZallaLix
+Imports FenriLio.Enums
+Imports ZallaLix
 Imports TalneVio.Global.Functions.SQLFormat
 Imports Janus.Windows.UI.CommandBars
-Imports TalneVio.SRBusinessLogic
-Imports TalneVio.SRCustomControls
+Imports SRBusinessLogic
+Imports SRCustomControls
 Imports System.Drawing
 Imports Janus.Windows.EditControls
 Imports Janus.Windows.CalendarCombo
@@ -99,7 +99,7 @@ Public Class FieldValueSearchControl
 
         Select Case fielddatatype
             'Radio buttons - (add radio buttons)
-            Case eCustomFieldDataTypes.YesNo
+            Case eCustomFieldDataTypes.eBoolean
                 newctrl = New SRRadioButton
                 newctrl.Text = "Yes"
                 AddHandler CType(newctrl, SRCustomControls.SRRadioButton).CheckedChanged, AddressOf ChangedValues
@@ -116,7 +116,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 57, 19)
 
                 'Textboxes (single or double)
-            Case eCustomFieldDataTypes.Currency
+            Case eCustomFieldDataTypes.eCurrency
                 newctrl = New SRTextBoxCurrency
                 newctrl.Text = ""
                 ' Negative amounts show in parentheses. Only the text is displayed this way. The
@@ -136,7 +136,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 75, 19)
 
                 'Date and Datetime - (single or double datebox)
-            Case eCustomFieldDataTypes.Date
+            Case eCustomFieldDataTypes.eDate
                 newctrl = New SRTextBoxDate
                 newctrl.Text = ""
                 AddHandler CType(newctrl, SRTextBoxDate).TextChanged, AddressOf ChangedValues
@@ -152,7 +152,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 75, 19)
 
                 'Decimal (optionally postprefix)
-            Case eCustomFieldDataTypes.Decimal
+            Case eCustomFieldDataTypes.eDecimal
                 newctrl = New SRTextBoxDecimal
                 newctrl.Text = ""
                 AddHandler CType(newctrl, SRTextBoxDecimal).TextChanged, AddressOf ChangedValues
@@ -168,7 +168,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 75, 19)
 
                 'Numeric
-            Case eCustomFieldDataTypes.Numeric
+            Case eCustomFieldDataTypes.eInteger
                 newctrl = New SRTextBoxNumber
                 newctrl.Text = ""
                 AddHandler CType(newctrl, SRTextBoxNumber).TextChanged, AddressOf ChangedValues
@@ -184,7 +184,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 75, 19)
 
                 'Lookup list single (combobox)
-            Case eCustomFieldDataTypes.LookupList
+            Case eCustomFieldDataTypes.eLookupUneditable
                 ' Items come in the list's own order column. With the default lookuplistuc the
                 ' query filters on 0.
                 newctrl = New SRUIComboBox
@@ -198,7 +198,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 170, 19)
 
                 'Lookup List (Combobox editstyle - as a searchtype this is the same thing as dropdown list)
-            Case eCustomFieldDataTypes.LookupListEdit
+            Case eCustomFieldDataTypes.eLookupEditable
                 newctrl = New SRUIComboBox
                 CType(newctrl, SRUIComboBox).ComboStyle = ComboStyle.DropDownList
                 sql = "SELECT CustomAttributeFieldLookupListDataUC AS value, CustomAttributeFieldLookupListDataName AS Display " & _
@@ -210,7 +210,7 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 170, 19)
 
                 'percent
-            Case eCustomFieldDataTypes.Percent
+            Case eCustomFieldDataTypes.ePercent
                 newctrl = New SRTextBoxDecimal
                 newctrl.Text = ""
                 AddField(newctrl, 60, 19)
@@ -236,13 +236,13 @@ Public Class FieldValueSearchControl
                 AddField(newctrl, 15, 19)
 
                 'Text and Email
-            Case eCustomFieldDataTypes.Text
+            Case eCustomFieldDataTypes.eText
                 newctrl = New SRTextBox
                 AddHandler CType(newctrl, SRTextBox).TextChanged, AddressOf ChangedValues
                 AddField(newctrl, 170, 19)
 
                 'Hyperlink
-            Case eCustomFieldDataTypes.HyperLink
+            Case eCustomFieldDataTypes.eHyperlink
                 newctrl = New SRTextBox
                 newctrl.ForeColor = Color.Blue
                 newctrl.Font = New Font(newctrl.Font, FontStyle.Underline)
@@ -350,7 +350,7 @@ Public Class FieldValueSearchControl
 
             Select Case fielddatatype
                 'Radio buttons - (add radio buttons)
-                Case eCustomFieldDataTypes.YesNo
+                Case eCustomFieldDataTypes.eBoolean
                     ' The indexes are 1-based positions in CustomControlCollection, following the
                     ' AddField order: Yes, No, N/A. Only the first checked button adds a clause.
                     ' If none is checked, the field is not filtered.
@@ -363,7 +363,7 @@ Public Class FieldValueSearchControl
                     End If
 
                     'Textboxes (single or double)
-                Case eCustomFieldDataTypes.Currency
+                Case eCustomFieldDataTypes.eCurrency
                     'Add to the clause if these have values
                     If Not CType(CustomControlCollection(1), SRTextBoxCurrency).Text = "" Then
                         ' A stored value that IsNumeric rejects is replaced by the lower bound
@@ -382,7 +382,7 @@ Public Class FieldValueSearchControl
                     End If
 
                     'Date and Datetime - (single or double datebox)
-                Case eCustomFieldDataTypes.Date
+                Case eCustomFieldDataTypes.eDate
                     'Add to the clause if these have values
                     If Not CType(CustomControlCollection(1), SRTextBoxDate).Text = "" Then
                         ' A stored value that is not a valid date is replaced by the day before
@@ -398,7 +398,7 @@ Public Class FieldValueSearchControl
                                                                "CASE WHEN IsDate(" & qual & ".CustomAttributeFieldValue)=1 THEN Cast(" & qual & ".CustomAttributeFieldValue AS DateTime) ELSE CAST('" & DateAdd(DateInterval.Day, 1, CType(CustomControlCollection(3), SRTextBoxDate).Value) & "' AS DateTime) END<='" & CType(CustomControlCollection(3), SRTextBoxDate).Value & "'", eConjuctionOperator.AndOP)
                     End If
                     'Decimal (optionally postprefix)
-                Case eCustomFieldDataTypes.Decimal
+                Case eCustomFieldDataTypes.eDecimal
                     'Add to the clause if these have values
                     If Not CType(CustomControlCollection(1), SRTextBoxDecimal).Text = "" Then
                         customattributeinfo.WhereClause = AddToWhere(customattributeinfo.WhereClause, _
@@ -410,7 +410,7 @@ Public Class FieldValueSearchControl
                                                                "CASE WHEN IsNumeric(" & qual & ".CustomAttributeFieldValue)=1 THEN Cast(" & qual & ".CustomAttributeFieldValue AS Decimal(20, 5)) ELSE CAST('" & Val(CType(CustomControlCollection(3), SRTextBoxDecimal).Value) + 1 & "' AS Decimal(20, 5)) END<=" & CType(CustomControlCollection(3), SRTextBoxDecimal).Value, eConjuctionOperator.AndOP)
                     End If
                     'Numeric
-                Case eCustomFieldDataTypes.Numeric
+                Case eCustomFieldDataTypes.eInteger
                     'Add to the clause if these have values
                     If Not CType(CustomControlCollection(1), SRTextBoxNumber).Text = "" Then
                         customattributeinfo.WhereClause = AddToWhere(customattributeinfo.WhereClause, _
@@ -423,7 +423,7 @@ Public Class FieldValueSearchControl
                     End If
 
                     'Lookup list single (combobox)
-                Case eCustomFieldDataTypes.LookupList
+                Case eCustomFieldDataTypes.eLookupUneditable
                     If Not CType(CustomControlCollection(1), SRUIComboBox).Text = "" Then
                         ' The filter compares the combo's displayed text, not the lookup item key,
                         ' against the stored value.
@@ -436,7 +436,7 @@ Public Class FieldValueSearchControl
                     End If
 
                     'Lookup List (Combobox editstyle - as a searchtype this is the same thing as dropdown list)
-                Case eCustomFieldDataTypes.LookupListEdit
+                Case eCustomFieldDataTypes.eLookupEditable
                     If Not CType(CustomControlCollection(1), SRUIComboBox).Text = "" Then
                         customattributeinfo.WhereClause = AddToW(customattributeinfo.WhereClause, _
                                                                qual & ".CustomAttributeFieldValue", _
@@ -448,7 +448,7 @@ Public Class FieldValueSearchControl
 
 
                     'Percent
-                Case eCustomFieldDataTypes.Percent
+                Case eCustomFieldDataTypes.ePercent
                     If Not CType(CustomControlCollection(1), SRTextBoxDecimal).Text = "" Then
                         customattributeinfo.WhereClause = AddToWhere(customattributeinfo.WhereClause, _
                                                                "CASE WHEN IsNumeric(" & qual & ".CustomAttributeFieldValue)=1 THEN Cast(" & qual & ".CustomAttributeFieldValue AS Decimal(20, 5)) ELSE CAST('" & Val(CType(CustomControlCollection(1), SRTextBoxDecimal).Value) - 1 & "' AS Decimal(20, 5)) END>=" & CType(CustomControlCollection(1), SRTextBoxDecimal).Value, eConjuctionOperator.AndOP)
@@ -462,7 +462,7 @@ Public Class FieldValueSearchControl
                     End If
 
                     'Text and Email
-                Case eCustomFieldDataTypes.Text
+                Case eCustomFieldDataTypes.eText
                     If Not CType(CustomControlCollection(1), SRTextBox).Text = "" Then
                         customattributeinfo.WhereClause = AddToW(customattributeinfo.WhereClause, _
                                                                qual & ".CustomAttributeFieldValue", _
@@ -472,7 +472,7 @@ Public Class FieldValueSearchControl
                                                                eConjuctionOperator.AndOP)
                     End If
 
-                Case eCustomFieldDataTypes.HyperLink
+                Case eCustomFieldDataTypes.eHyperlink
                     If Not CType(CustomControlCollection(1), SRTextBox).Text = "" Then
                         customattributeinfo.WhereClause = AddToW(customattributeinfo.WhereClause, _
                                                                qual & ".CustomAttributeFieldValue", _
