@@ -49,6 +49,16 @@ Public Class SRBLUserSecurityTests
         Assert.Throws(Of SRBLExceptionUserNameAlreadyExists)(Function() bl.CreateUser(userID, "other", "Admin", contact, True, "", "", Nothing))
     End Sub
 
+    ' The user made by ID, password and group only (frmLogon) is stored, with its password.
+    <Fact>
+    Public Sub UserMadeByIDPasswordAndGroupIsStored()
+        SRBLCommissionsTests.UseStandIn()
+        Dim userID As String = "g" & New Random().Next(100000, 999999)
+        Dim bl As New SRBLUserSecurity
+        Assert.True(bl.CreateUser(userID, "secret", "Admin"))
+        Assert.True(bl.AuthenticateUser(userID, "secret"))
+    End Sub
+
     <Fact>
     Public Sub NewUserIsRefusedWithTheExceptionOfItsFault()
         Assert.Throws(Of SRBLExceptionUserIDContainsSpaces)(Sub() Create("john smith", "secret"))

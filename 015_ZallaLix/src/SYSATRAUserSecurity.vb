@@ -94,9 +94,10 @@ Public Class SYSATRAUserSecurity
         AddParameter("@UserSecurityGroupID", SqlDbType.VarChar, 100, UserGroup)
         ' Unlike the seven-argument overload, this one sets both dates to Now and passes no
         ' Active, email or address book values.
-        AddParameter("@IsLoggedOn", SqlDbType.Bit, 1, 0)
+        AddParameter("@IsLoggedOn", SqlDbType.Bit, 1, False)
         AddParameter("@LastLoginDate", SqlDbType.DateTime, 8, Now)
         AddParameter("@LastPasswordChange", SqlDbType.DateTime, 8, Now)
+        ExecuteStoredProcedure()
 
         Return ds
 
