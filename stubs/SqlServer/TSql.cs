@@ -645,8 +645,7 @@ namespace SqlServerStub
             if (Accept("DROP"))
             {
                 if (Accept("CONSTRAINT")) { Ident(); return new Stmt { Kind = "noop" }; }
-                Accept("COLUMN");
-                do s.Body.Add(new Stmt { Kind = "sql", Sql = "ALTER TABLE " + Q(tb) + " DROP COLUMN " + Q(Ident()) }); while (AcceptOp(","));
+                do { Accept("COLUMN"); s.Body.Add(new Stmt { Kind = "sql", Sql = "ALTER TABLE " + Q(tb) + " DROP COLUMN " + Q(Ident()) }); } while (AcceptOp(","));
                 return s;
             }
             if (Accept("ALTER"))
