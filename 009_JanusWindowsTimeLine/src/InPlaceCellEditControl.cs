@@ -40,17 +40,17 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Style precedence, lowest first: timeline items style with control colors and font, then
+        /// Style precedence, lowest first: timeline items style with the control's alpha defaults, then
         /// the item own style, then the selected style.
         /// </summary>
         private void CalcTextLayout()
         {
-            this.cachedStyle = new TimeLineFormatStyle(this.timeLine.ItemsFormatStyle, this.timeLine.BackColor, this.timeLine.ForeColor, this.timeLine.Font);
+            this.cachedStyle = new TimeLineFormatStyle(this.timeLine.ItemsFormatStyle, this.timeLine.ResolvedAlpha, this.timeLine.ResolvedBackColorAlphaMode, this.timeLine.ResolvedForeColorAlphaMode);
             if (cell.FormatStyle != null)
             {
-                this.cachedStyle = this.cachedStyle.MergeWith(this.cell.FormatStyle);
+                this.cachedStyle = this.cachedStyle.Override(this.cell.FormatStyle);
             }
-            this.cachedStyle = this.cachedStyle.MergeWith(this.timeLine.SelectedFormatStyle);
+            this.cachedStyle = this.cachedStyle.Override(this.timeLine.SelectedFormatStyle);
         }
 
         protected override void OnPaint(PaintEventArgs e)

@@ -987,5 +987,13 @@ namespace Janus.Windows.TimeLine
 			System.Drawing.Rectangle rect = new System.Drawing.Rectangle( left, top, width, height ); 
 			return rect;
 		}
+
+		/// <summary>
+		/// True for a missing value: null or DBNull.
+		/// </summary>
+		internal static bool IsNullValue( object value )
+		{
+			return value == null || value == System.DBNull.Value;
+		}
 	}
 }

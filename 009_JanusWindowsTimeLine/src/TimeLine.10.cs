@@ -652,15 +652,15 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			// With item.akg set and exactly one entry in selectedItems, the selection is kept as it is, and
+			// With item selected and exactly one entry in selectedItems, the selection is kept as it is, and
 			// p(item) is called only when AllowEdit is true.
-			if ( item.akg )
+			if ( item.Selected )
 			{
 				if ( selectedItems.Count == 1 )
 				{
 					if ( AllowEdit )
 					{
-						p( item );
+						InPlaceEditItem = item;
 					}
 					base.Invalidate();
 					return;
@@ -686,7 +686,7 @@ namespace Janus.Windows.TimeLine
 			// hit-tested.
 			if ( ad() != null )
 			{
-				p( null );
+				InPlaceEditItem = null;
 			}
 
 			Point pt = PointToClient( Cursor.Position );
@@ -712,7 +712,7 @@ namespace Janus.Windows.TimeLine
 								if ( pt.X > left && pt.X < left + RowHeaderWidth )
 								{
 									row.Node.a().a( !row.Node.a().a() );
-									K();
+									RebuildRows();
 								}
 							}
 						}
@@ -721,8 +721,8 @@ namespace Janus.Windows.TimeLine
 							// t() and H() run after the toggle and before the repaint.
 							row.Node.a( !row.Expanded );
 
-							t();
-							H();
+							FormatGroupRowList();
+							LayoutItems();
 							base.Invalidate();
 						}
 					}
@@ -859,7 +859,7 @@ namespace Janus.Windows.TimeLine
 				if ( defaultGroupMode != value )
 				{
 					defaultGroupMode = value;
-					M();
+					ProcessFilter();
 				}
 			}
 		}

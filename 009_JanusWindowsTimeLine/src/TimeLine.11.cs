@@ -27,8 +27,8 @@ namespace Janus.Windows.TimeLine
 			// Captions sit at the bottom of their rectangle. The shared StringFormat is set to
 			// Center again at the end for later drawing.
 			stringFormat.LineAlignment = StringAlignment.Far;
-			TimeLineFormatStyle newFormatStyle = new TimeLineFormatStyle(itemFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
-			TimeLineFormatStyle newItemBarFormatStyle = new TimeLineFormatStyle(ItemsBarFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+			TimeLineFormatStyle newFormatStyle = new TimeLineFormatStyle(itemFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
+			TimeLineFormatStyle newItemBarFormatStyle = new TimeLineFormatStyle(ItemsBarFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 
 			TimeLineFormatStyle tlfsItem;
 			TimeLineFormatStyle tlfsItemBar;
@@ -420,10 +420,10 @@ namespace Janus.Windows.TimeLine
 			bool groupRowIsThemed = IsThemed(ThemedArea.GroupRows);
 			bool rowHeaderIsThemed = IsThemed(ThemedArea.RowHeader);
 			TimeLineFormatStyle defaultRowHeaderStyle = new TimeLineFormatStyle(
-				rowHeadersFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+				rowHeadersFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 
 			TimeLineFormatStyle defaultGroupRowStyle = new TimeLineFormatStyle(
-				groupRowFormatStyle, GetDefaultFont(), GetDefaultForeColor(), GetDefaultBackColor());
+				groupRowFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 
 			TimeLineGroup rowProperties = null;
 
@@ -647,7 +647,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (expandedHighlightImage == null)
 					expandedHighlightImage =
-						TimeLineUtils.CreateHighlightButtonImage(backColor, start, end, true);
+						Utilities.CreateExpandButtonImage(backColor, start, end, true);
 				return expandedHighlightImage;
 			}
 			if (expandedGroupImage == null)
@@ -660,7 +660,7 @@ namespace Janus.Windows.TimeLine
 			if (blueGreen == true)
 			{
 				if (collapsedHighlightImage == null)
-					collapsedHighlightImage = TimeLineUtils.CreateHighlightButtonImage(backColor, start, end, false);
+					collapsedHighlightImage = Utilities.CreateExpandButtonImage(backColor, start, end, false);
 				return collapsedHighlightImage;
 			}
 			if (collapsedGroupImage == null)
@@ -862,7 +862,7 @@ namespace Janus.Windows.TimeLine
 			// same parent counts. Otherwise the first match is returned.
 			foreach (TimeLineGroupRow currentGroupRow in groupRows)
 			{
-				if (currentGroupRow.Group.Level == index && Utilities.CompareForGrouping(currentGroupRow.Value, value, null, true) == 0)
+				if (currentGroupRow.Group.Index == index && Utilities.CompareForGrouping(currentGroupRow.Value, value, null, true) == 0)
 				{
 					if (parentRowInfo != null)
 					{
@@ -894,7 +894,7 @@ namespace Janus.Windows.TimeLine
 			object parentValue = null;
 			if (parentrow != null)
 			{
-				parentValue = parentrow.Parent.Value;
+				parentValue = parentrow.Parent.Node.Item;
 			}
 			RowInfo parentRowInfo = null;
 			if (parentrow != null)
@@ -1054,6 +1054,15 @@ namespace Janus.Windows.TimeLine
 				}
 				return internalImageList;
 			}
+		}
+
+		/// <summary>
+		/// True while no currency manager binds the TimeLine, so the fields' types are not taken
+		/// from a data source.
+		/// </summary>
+		internal bool IsManagerLocked
+		{
+			get { return this.currencyManager == null; }
 		}
 
 		internal bool IsInitializing

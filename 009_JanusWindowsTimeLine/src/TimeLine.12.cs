@@ -26,7 +26,7 @@ namespace Janus.Windows.TimeLine
 		{
 			object collection = jnsq.Node.Item;
 			int num = group.Index;
-			TimeLineGroupRow timeLineGroupRow = this.a(collection, num, jnsq.Parent);
+			TimeLineGroupRow timeLineGroupRow = this.GetGroupRow(collection, num, jnsq.Parent);
 			
 			int num2 = rectangle.Left + this.groupIndent * num;
 			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
@@ -689,7 +689,7 @@ namespace Janus.Windows.TimeLine
 			f.FormatFlags |= StringFormatFlags.FitBlackBox;
 			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			bool flag = this.b(area);
-			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, F(), D(), E());
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(timescale.FormatStyle);
 			Brush ab = null;
 			if (flag)
@@ -808,7 +808,7 @@ namespace Janus.Windows.TimeLine
 			}
 			Brush br = null;
 			bool flag = this.b(ThemedArea.LowerTierScale);
-			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, F(), D(), E());
+			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(this.BottomTier.FormatStyle);
 			TimeLineFormatStyle formatStyle2 = null;
 			VisualStyle style = this.a(ThemedArea.LowerTierScale);
@@ -905,8 +905,8 @@ namespace Janus.Windows.TimeLine
 					}
 					this.intervalSize = value;
 					this.a((Graphics)null);
-					this.K();
-					this.Q();
+					this.RebuildRows();
+					this.InvalidateLayout();
 				}
 			}
 		}

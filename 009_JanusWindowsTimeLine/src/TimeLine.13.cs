@@ -421,13 +421,13 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			else if (blinkItem != null)
+			else if (timerItem != null)
 			{
-				// Toggles blinkItem's state on each tick; the timer stops once the counter exceeds 4.
-				blinkItem.a(!blinkItem.a());
-				Invalidate(Utilities.ToRectangle(blinkItem.proposedLayoutRectangle));
-				blinkCount++;
-				if (blinkCount > 4)
+				// Toggles the timer item's state on each tick; the timer stops once the counter exceeds 4.
+				timerItem.TimerElapsed = !timerItem.TimerElapsed;
+				Invalidate(Utilities.ToRectangle(timerItem.proposedLayoutRectangle));
+				hotItemTimer++;
+				if (hotItemTimer > 4)
 				{
 					ClearMouseDownTimer();
 				}
@@ -444,7 +444,7 @@ namespace Janus.Windows.TimeLine
 				timer.Interval = SystemInformation.DoubleClickTime;
 			}
 
-			o((TimeLineItem)null);
+			TimerItem = null;
 		}
 	}
 }

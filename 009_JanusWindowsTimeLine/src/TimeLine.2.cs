@@ -76,7 +76,7 @@ namespace Janus.Windows.TimeLine
 					{
 						if(!timescaleValidationOn)
 							ResumeTimescaleValidation();
-						RecalculateTimeLineMeasures(g);
+						CalculateChunks(g);
 					}
 					if (minMaxDatesPending)
 					{
@@ -90,7 +90,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (itemsLayoutPending)
 					{
-						UpdateTimeLineLayout(g);
+						DrawTimeline(g);
 					}
 					 g.Dispose();
 					g=null;

@@ -75,7 +75,7 @@ namespace Janus.Windows.TimeLine
                         }
                         else if (force)
                         {
-                            x();
+                            InitSource();
                         }
                     }
                 }
@@ -114,7 +114,7 @@ namespace Janus.Windows.TimeLine
         internal override void OnAreaStyleChanged(EventArgs e)
         {
             UpdateFormatStyles();
-            K();
+            RebuildRows();
         }
 
         /// <summary>
@@ -137,7 +137,7 @@ namespace Janus.Windows.TimeLine
             if (invalidArea == ThemedArea.Border)
             {
                 base.InvalidateAreasStyle(invalidArea);
-                K();
+                RebuildRows();
                 return;
             }
             VisualStyle theme = a(invalidArea);
@@ -234,7 +234,7 @@ namespace Janus.Windows.TimeLine
                 if (allowExpandRowHeader != value)
                 {
                     allowExpandRowHeader = value;
-                    K();
+                    RebuildRows();
                 }
             }
         }
@@ -253,7 +253,7 @@ namespace Janus.Windows.TimeLine
                 if (rowHeaderWidth != value)
                 {
                     rowHeaderWidth = value;
-                    K();
+                    RebuildRows();
                 }
             }
         }
@@ -272,7 +272,7 @@ namespace Janus.Windows.TimeLine
                 if (groupMode != value)
                 {
                     groupMode = value;
-                    M();
+                    ProcessFilter();
                 }
             }
         }
@@ -303,7 +303,7 @@ namespace Janus.Windows.TimeLine
                 if (showLastGroupAsRowHeader != value)
                 {
                     showLastGroupAsRowHeader = value;
-                    K();
+                    RebuildRows();
                 }
             }
         }
@@ -408,7 +408,7 @@ namespace Janus.Windows.TimeLine
             {
                 UnwireListEvents();
                 this.listManager = listManager;
-                x();
+                InitSource();
                 WireListEvents();
             }
         }
@@ -1167,15 +1167,15 @@ namespace Janus.Windows.TimeLine
                         if (this.items.Contains(timeLineItem))
                         {
                             this.items.InnerRemove(timeLineItem);
-                            Q();
-                            K();
+                            InvalidateLayout();
+                            RebuildRows();
                         }
                     }
                     else if (!this.items.Contains(timeLineItem))
                     {
                         this.items.InnerAdd(timeLineItem);
                         AddItemRow(timeLineItem);
-                        K();
+                        RebuildRows();
                     }
                 }
             }
@@ -1189,7 +1189,7 @@ namespace Janus.Windows.TimeLine
             if (item != null && handleItemChanged)
             {
                 RefreshRow(item.indexInCollection);
-                K();
+                RebuildRows();
             }
         }
 
@@ -1210,14 +1210,14 @@ namespace Janus.Windows.TimeLine
                 if (handleItemChanged)
                 {
                     RefreshRow(index);
-                    K();
+                    RebuildRows();
                 }
             }
             else
             {
                 this.items.Clear();
                 layoutItems.Clear();
-                x();
+                InitSource();
             }
         }
 
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.TimeLine
                     {
                         layoutItems.InnerMove(e.OldIndex, e.NewIndex);
                         groupBuilder.RefreshIndex();
-                        K();
+                        RebuildRows();
                         break;
                     }
                     if (handleItemAdded)
@@ -1285,7 +1285,7 @@ namespace Janus.Windows.TimeLine
                         }
                         this.items.InnerAdd(timeLineItem);
                         AddItemRow(timeLineItem);
-                        K();
+                        RebuildRows();
                     }
                     break;
                 // Skipped while handleItemChanged is false.
@@ -1293,7 +1293,7 @@ namespace Janus.Windows.TimeLine
                     if (handleItemChanged)
                     {
                         RefreshRow(e.NewIndex);
-                        K();
+                        RebuildRows();
                     }
                     break;
                 case ListChangedType.ItemDeleted:
@@ -1322,8 +1322,8 @@ namespace Janus.Windows.TimeLine
                             // into the list.
                             deletedItem.indexInCollection = -1;
                             deletedItem.rowIndex = -1;
-                            Q();
-                            K();
+                            InvalidateLayout();
+                            RebuildRows();
                         }
                         catch
                         {
@@ -1334,8 +1334,8 @@ namespace Janus.Windows.TimeLine
                 case ListChangedType.Reset:
                     layoutItems.Clear();
                     this.items.Clear();
-                    x();
-                    Q();
+                    InitSource();
+                    InvalidateLayout();
                     break;
             }
         }
@@ -1348,11 +1348,11 @@ namespace Janus.Windows.TimeLine
             if (rootRow != null)
             {
                 Graphics graphics = base.CreateGraphics();
-                a(graphics, groupBuilder.Children, rootRow);
+                InitializeTimelineRows(graphics, groupBuilder.Children, rootRow);
                 graphics.Dispose();
                 graphics = null;
-                t();
-                Q();
+                FormatGroupRowList();
+                InvalidateLayout();
             }
         }
     }

@@ -101,7 +101,7 @@ namespace Janus.Windows.TimeLine
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
             // is in place when FormatDataRows runs.
             this.InitializeValueLists();
-            this.FormatDataRows(g1, groupBuilder.Children, rootRow);
+            this.InitializeTimelineRows(g1, groupBuilder.Children, rootRow);
             g1.Dispose();
             g1 = null;
             // Needs tierRenderer, which the steps above fill.
@@ -117,7 +117,7 @@ namespace Janus.Windows.TimeLine
         }
         internal void InitializeValueLists()
         {
-            this.GetFormatGroupObjects();
+            this.InitializeGroups();
             FormattingGroupRowEventArgs eventArgs;
             foreach (TimeLineGroupRow row in groupRows)
             {
@@ -325,7 +325,7 @@ namespace Janus.Windows.TimeLine
 
         private void FormatGroupRowList()
         {
-            indexedGroupRows = new ArrayList();
+            visibleRows = new ArrayList();
             indexedItemRows = new ArrayList();
             if (tierRenderer.Count == 0)
             {
@@ -344,13 +344,13 @@ namespace Janus.Windows.TimeLine
                 {
                     if (visible || gr.GroupRow.Group.Index <= lastGroupIndex)
                     {
-                        gr.NodeIndex = indexedGroupRows.Count;
+                        gr.NodeIndex = visibleRows.Count;
                         // With ShowLastGroupAsRowHeader, group rows of the deepest level are not
                         // listed themselves and do not change lastGroupIndex's effect on
                         // visibility, which is forced back to true so their contents show.
                         if ((gr.GroupRow.Group.Index != groups.Count - 1) || (!this.ShowLastGroupAsRowHeader))
                         {
-                            indexedGroupRows.Add(gr);
+                            visibleRows.Add(gr);
                             visible = gr.Expanded;
                         }
                         else
@@ -368,7 +368,7 @@ namespace Janus.Windows.TimeLine
                             {
                                 foreach (RowNode childRow in gr.GroupRow.ChildRows)
                                 {
-                                    childRow.JQ.DisplayedIndex = indexedGroupRows.Count;
+                                    childRow.JQ.DisplayedIndex = visibleRows.Count;
                                     indexedItemRows.Add(childRow.JQ);
                                 }
                             }
@@ -377,8 +377,8 @@ namespace Janus.Windows.TimeLine
                 }
                 else if (visible && gr.RowType == RowType.Record)
                 {
-                    gr.NodeIndex = indexedGroupRows.Count;
-                    indexedGroupRows.Add(gr);
+                    gr.NodeIndex = visibleRows.Count;
+                    visibleRows.Add(gr);
                 }
 
             }
@@ -397,21 +397,21 @@ namespace Janus.Windows.TimeLine
             // the list has shrunk below its index. Both branches need at least one listed row.
             if (this.hotRow == null)
             {
-                this.hotRow = (RowInfo)indexedGroupRows[0];
+                this.hotRow = (RowInfo)visibleRows[0];
             }
-            else if (this.hotRow.NodeIndex > indexedGroupRows.Count - 1)
+            else if (this.hotRow.NodeIndex > visibleRows.Count - 1)
             {
-                this.hotRow = (RowInfo)indexedGroupRows[indexedGroupRows.Count - 1];
+                this.hotRow = (RowInfo)visibleRows[visibleRows.Count - 1];
             }
 
             // Adjust Scroll
-            base.ComputeScrollRange(0, indexedGroupRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.NodeIndex);
+            base.ComputeScrollRange(0, visibleRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.NodeIndex);
 
             // Rows per page is the client height below the top area divided by RowHeight - 1,
             // rounded down, so a partly visible row does not count. Example: height 400, top 40,
             // RowHeight 21 gives 360 / 20 = 18 rows, and the scroll bar hides when 18 or fewer
             // rows are listed. RowHeight must be greater than 1.
-            if (((ClientRectangle.Height - base.TopRectangle()) / (RowHeight - 1)) >= indexedGroupRows.Count)
+            if (((ClientRectangle.Height - base.TopRectangle()) / (RowHeight - 1)) >= visibleRows.Count)
             {
                 base.VisibleScrollBar(false);
             }
@@ -519,7 +519,7 @@ namespace Janus.Windows.TimeLine
                     }
                 }
                 Apply();
-                this.FormatDataRowList();
+                this.FillData();
             }
             catch (Exception ex)
             {

@@ -253,7 +253,7 @@ namespace Janus.Windows.TimeLine
 				if (rowHeight != value)
 				{
 					rowHeight = value;
-					Q();
+					InvalidateLayout();
 				}
 			}
 		}
@@ -397,7 +397,7 @@ namespace Janus.Windows.TimeLine
 						FirstDate = minDate;
 					}
 					ProcessFilter();
-					Q();
+					InvalidateLayout();
 				}
 			}
 		}
@@ -444,7 +444,7 @@ namespace Janus.Windows.TimeLine
 						FirstDate = maxDate;
 					}
 					ProcessFilter();
-					Q();
+					InvalidateLayout();
 				}
 			}
 		}
@@ -637,7 +637,7 @@ namespace Janus.Windows.TimeLine
 			// s() runs once, on the first collection after rowsInvalid is set.
 			if (rowsInvalid)
 			{
-				s();
+				InitializeValueLists();
 				rowsInvalid = false;
 			}
 			int W = 0;
@@ -655,7 +655,7 @@ namespace Janus.Windows.TimeLine
 			foreach (RowNode tmpi in Rs)
 			{
 				TimeLineItem record2 = tmpi.Record;
-				record2.a(hr);
+				record2.GroupIndex = hr;
 				DateTime timelineItemStartTime;
 				object lsb = record2.StartTime;
 				DateTime doitnow = record2.EndTime;
@@ -687,14 +687,14 @@ namespace Janus.Windows.TimeLine
 							rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
 							//temporarily setting the right X
 							item.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
-							record2.c(rightCoordinate);
+							record2.RealDuration = rightCoordinate;
 							if (rightCoordinate + leftCoordinate > item.a())
 							{
 								item.a(rightCoordinate + leftCoordinate);
 							}
-							record2.d(item.a());
-							record2.a(leftCoordinate);
-							record2.d(item.a());
+							record2.LaneEnd = item.a();
+							record2.Position = leftCoordinate;
+							record2.Lane = item.b();
 							break;
 						}
 					}
@@ -706,20 +706,20 @@ namespace Janus.Windows.TimeLine
 						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
-							TimeLineGroupRow jCourse = this.a(dt.Node.Item, hr, dt.Parent);
+							TimeLineGroupRow jCourse = this.GetGroupRow(dt.Node.Item, hr, dt.Parent);
 							jZw.GroupRow = jCourse;
 						}
 						JNSS Dn = wUnavailable.a();
 						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
 						Dn.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
-						record2.c(rightCoordinate);
+						record2.RealDuration = rightCoordinate;
 						if (rightCoordinate + leftCoordinate > Dn.a())
 						{
 							Dn.a(rightCoordinate + leftCoordinate);
 						}
-						record2.d(Dn.a());
-						record2.a(leftCoordinate);
-						record2.d(Dn.a());
+						record2.LaneEnd = Dn.a();
+						record2.Position = leftCoordinate;
+						record2.Lane = Dn.b();
 						tierRenderer.Add(jZw);
 					}
 				}
@@ -965,7 +965,7 @@ namespace Janus.Windows.TimeLine
 				rangeAnchor = selectedRange.End;
 
 				ProcessFilter();
-				Q();
+				InvalidateLayout();
 
 				BottomTier.NewSchedule = false;
 			}
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.TimeLine
 			// DateRangeExistsInTimeline tests against them.
 			visibleEndPixel = DateTimeToPixelX(minDate, lastDate);
 
-			H();
+			LayoutItems();
 
 			if (ad() != null && itemEditor != null)
 			{
@@ -1265,7 +1265,7 @@ namespace Janus.Windows.TimeLine
 					RowInfo jNo = new RowInfo(RowType.SourceRow, groupBuilder, (RowInfo)null);
 					Graphics g = CreateGraphics();
 					InitializeTimelineRows(g, groupBuilder.Children, jNo);
-					t();
+					FormatGroupRowList();
 					g.Dispose();
 					g = null;
 				}
@@ -1282,7 +1282,7 @@ namespace Janus.Windows.TimeLine
 		internal void StopRowGeneration()
 		{
 			minMaxDatesPending = true;
-			Q();
+			InvalidateLayout();
 		}
 	}
 }

@@ -238,13 +238,13 @@ namespace Janus.Windows.TimeLine
 					timeLineItem.rowIndex = -1;
 					break;
 				case EditType.Clear:
-					this.p((TimeLineItem)null);
-					this.M();
+					this.InPlaceEditItem = null;
+					this.ProcessFilter();
 					break;
 			}
 
             // K runs after every edit, including unmatched edit types.
-            this.K();
+            this.RebuildRows();
 		}
 
         /// <summary>
@@ -345,12 +345,12 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.minMaxDatesPending)
 						{
-							this.r();
+							this.UpdateMinMaxDates();
                             this.minMaxDatesPending = false;
 						}
 						if (this.layoutsPending)
 						{
-							this.L();
+							this.UpdateLayouts();
 						}
 						if (this.measuresPending || this.itemsLayoutPending)
 						{
@@ -362,10 +362,10 @@ namespace Janus.Windows.TimeLine
 								this.ResumeTimescaleValidation();
 							}
 
-							this.b(graphics);
+							this.CalculateChunks(graphics);
 							if (this.itemsLayoutPending)
 							{
-								this.c(graphics);
+								this.DrawTimeline(graphics);
 							}
 
 							graphics.Dispose();
@@ -879,7 +879,7 @@ namespace Janus.Windows.TimeLine
 			// Rows are built first, because the search below starts from groupBuilder.
 			if (this.groupBuilder == null)
 			{
-				this.r();
+				this.UpdateMinMaxDates();
 				this.minMaxDatesPending = false;
 			}
 			// A pending layout is forced now with a temporary Graphics so row positions are
@@ -893,10 +893,10 @@ namespace Janus.Windows.TimeLine
 						this.ResumeTimescaleValidation();
 					}
 					Graphics g = CreateGraphics();
-					this.b(g);
+					this.CalculateChunks(g);
 					if (this.itemsLayoutPending)
 					{
-						this.c(g);
+						this.DrawTimeline(g);
 					}
 					g.Dispose();
 					g = null;
@@ -963,7 +963,7 @@ namespace Janus.Windows.TimeLine
 
 			System.DateTime dt = date;
 
-			this.f(ClientRectangle.Left);
+			this.GetItemsAreaLeft(ClientRectangle.Left);
 
 			dt = dt.AddSeconds(-secondsForRowSwitch);
 			if (dt > DateTime.MinValue)
@@ -997,8 +997,8 @@ namespace Janus.Windows.TimeLine
 			}
 			if (changeHandled)
 			{
-				this.t();
-				this.H();
+				this.FormatGroupRowList();
+				this.LayoutItems();
                 this.Invalidate();
 			}
 
@@ -1038,7 +1038,7 @@ namespace Janus.Windows.TimeLine
 			{
 				this.FirstDate = this.minDate;
 			}
-			this.o(itemUtilizer.a());
+			this.TimerItem = itemUtilizer.Record;
 		}
 
 		/// <exclude/>
@@ -1340,26 +1340,26 @@ namespace Janus.Windows.TimeLine
 						this.ResumeTimescaleValidation();
 					}
 
-					this.b(e.Graphics);
+					this.CalculateChunks(e.Graphics);
 				}
 
 				if (this.minMaxDatesPending)
 				{
-					this.r();
+					this.UpdateMinMaxDates();
 					this.minMaxDatesPending = false;
 				}
 				if (this.layoutsPending)
 				{
-					this.L();
+					this.UpdateLayouts();
 				}
 				if (this.rowsInvalid)
 				{
-					this.s();
+					this.InitializeValueLists();
 					this.rowsInvalid = false;
 				}
 				if (this.itemsLayoutPending)
 				{
-					this.c(e.Graphics);
+					this.DrawTimeline(e.Graphics);
 				}
 
 				// Draw the background image first.
@@ -1545,7 +1545,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (areaResult.RowType == RowType.Group)
 					{
-						return this.a(areaResult.Node.Item, areaResult.Node.Level, areaResult.Parent);
+						return this.GetGroupRow(areaResult.Node.Item, areaResult.Node.Group.Index, areaResult.Parent);
 					}
 					else
 					{
@@ -1556,7 +1556,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (areaResult.RowType == RowType.Group)
 							{
-								return this.a(areaResult.Node.Item, areaResult.Node.Level, areaResult.Parent);
+								return this.GetGroupRow(areaResult.Node.Item, areaResult.Node.Group.Index, areaResult.Parent);
 							}
 							areaResult = areaResult.Parent;
 						}

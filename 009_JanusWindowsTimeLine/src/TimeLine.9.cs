@@ -582,7 +582,7 @@ namespace Janus.Windows.TimeLine
 						// Steps back whole weeks by the week-of-year number modulo diff. The week
 						// is taken from the current culture's calendar using this control's week
 						// rule and first day.
-						AmountOfWeeks = DateTimeFormatInfo.CurrentInfo.Calendar.GetWeekOfYear(date,this.WeekRule,NativeMethods.ToDayOfWeek(this.FirstDayOfWeek));
+						AmountOfWeeks = DateTimeFormatInfo.CurrentInfo.Calendar.GetWeekOfYear(date,this.WeekRule,Utilities.ToSystemDayOfWeek(this.FirstDayOfWeek));
 						WeekF = AmountOfWeeks % diff;
 						if (WeekF >0)
 							date = date.AddDays(-WeekF*7);
@@ -654,7 +654,7 @@ namespace Janus.Windows.TimeLine
 			bool allowDrop = this.AllowDrop;
 			// The control must accept drops onto itself for its own drag events to fire. The
 			// previous AllowDrop value is put back after the drag.
-			NativeMethods.SetAllowDrop(this, true);
+			Utilities.SetAllowDrop(this, true);
 			this.dragging = true;
 
 			
@@ -679,7 +679,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			dragging = false;
-			NativeMethods.SetAllowDrop(this, allowDrop);
+			Utilities.SetAllowDrop(this, allowDrop);
 			draggedItems = null;
 			mouseDownLocation = Point.Empty;
 			Invalidate();
@@ -1240,7 +1240,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					NativeMethods.FocusContainer(itemEditor.textBox);
+					Utilities.FocusControl(itemEditor.textBox);
 				}
 				return !e.Cancel;
 			}

@@ -61,7 +61,7 @@ namespace Janus.Windows.TimeLine
         private BindingMemberInfo dataMember;
         private CurrencyManager currencyManager;
         private TimeLineGroupCollection groups;
-        private bool groupsChanged;
+        internal bool groupsChanged;
         private int groupIndent;
         private GroupMode groupMode;
         private bool groupHeaderVisible;
@@ -248,8 +248,7 @@ namespace Janus.Windows.TimeLine
         private int bottomTierCharWidth;
         private int topTierCharWidth;
         private bool resizingItem;
-        private TimeLineItem blinkItem;
-        private int blinkCount;
+        private int hotItemTimer;
         private bool mouseIsDown;
         private RowInfo topRow;
         private TimeLineFormatStyle lowerScaleTierFormatStyle;
@@ -285,7 +284,6 @@ namespace Janus.Windows.TimeLine
         private bool overscrollVertical;
         private string itemsPrefix = string.Empty;
         private string itemsSufix = string.Empty;
-        private ArrayList indexedGroupRows;
         private ArrayList indexedItemRows;
         private static readonly object EventSelectedItemsChanged = new object();
         private static readonly object EventEditingItem = new object();
@@ -558,7 +556,7 @@ namespace Janus.Windows.TimeLine
             }
 
             // K runs after both the full and the partial load.
-            K();
+            RebuildRows();
         }
 
         /// <summary>
@@ -1123,8 +1121,8 @@ namespace Janus.Windows.TimeLine
                         // Invalidate in that order. Keep the three calls together.
                         this.focusedRow.Node.Expanded = !this.focusedRow.Node.Expanded;
 
-                        t();
-                        H();
+                        FormatGroupRowList();
+                        LayoutItems();
                         Invalidate();
                     }
                     break;
@@ -1135,8 +1133,8 @@ namespace Janus.Windows.TimeLine
                     {
                         this.focusedRow.Node.Expanded = false;
 
-                        t();
-                        H();
+                        FormatGroupRowList();
+                        LayoutItems();
                         Invalidate();
                     }
                     break;
@@ -1147,8 +1145,8 @@ namespace Janus.Windows.TimeLine
                     {
                         this.focusedRow.Node.Expanded = true;
 
-                        t();
-                        H();
+                        FormatGroupRowList();
+                        LayoutItems();
                         Invalidate();
                     }
                     break;
@@ -1161,8 +1159,8 @@ namespace Janus.Windows.TimeLine
                         {
                             this.focusedRow.Node.Expanded = false;
 
-                            t();
-                            H();
+                            FormatGroupRowList();
+                            LayoutItems();
                             Invalidate();
                         }
                         else
@@ -1204,8 +1202,8 @@ namespace Janus.Windows.TimeLine
                         if (!this.focusedRow.Expanded)
                         {
                             this.focusedRow.Node.Expanded = true;
-                            t();
-                            H();
+                            FormatGroupRowList();
+                            LayoutItems();
                             Invalidate();
                         }
                         else
@@ -1457,7 +1455,7 @@ namespace Janus.Windows.TimeLine
                         // The editor is clipped to the client area. Example: a left gutter of 50
                         // and an item starting at 20 give a delta of 30, so the width shrinks by
                         // 30 and X becomes 50. showLeftBorder and showRightBorder record which edge was cut.
-                        int leftGutter = this.f(this.ClientRectangle.Left);
+                        int leftGutter = this.GetItemsAreaLeft(this.ClientRectangle.Left);
                         if (rect.X < leftGutter)
                         {
                             int majorDelta = leftGutter - rect.X;

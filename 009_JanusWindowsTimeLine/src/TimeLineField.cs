@@ -221,9 +221,9 @@ namespace Janus.Windows.TimeLine
 				if (!Enum.IsDefined(typeof(GroupInterval), value))
 					throw new InvalidEnumArgumentException();
 
-				// Minutes is stored as Value, so reading the property back after setting Minutes
+				// Default is stored as Value, so reading the property back after setting Default
 				// returns Value.
-				if (value == GroupInterval.Minutes)
+				if (value == GroupInterval.Default)
 					value = GroupInterval.Value;
 
 				if (value != defaultGroupInterval)
@@ -280,7 +280,7 @@ namespace Janus.Windows.TimeLine
 					// A format mode change only recalculates visible items; grouping is not
 					// redone.
 					if (TimeLine != null)
-						TimeLine.RecalcVisibleItems();
+						TimeLine.InvalidateItems();
 				}
 			}
 		}
@@ -385,7 +385,7 @@ namespace Janus.Windows.TimeLine
 						case DataMemberMapping.StartTimeMember:
 							return TimeLine.StartTimeMember;
 						case DataMemberMapping.DescriptionMember:
-							return TimeLine.DescriptionMember;
+							return TimeLine.TextMember;
 					}
 				}
 				return dataMember;
@@ -430,7 +430,7 @@ namespace Janus.Windows.TimeLine
         private void OnPropertyValueChanged()
         {
             if (collection != null)
-                collection.OnCollectionChanged(this, EditType.Change);
+                collection.OXChangeCollection(this, EditType.Change);
         }
 
 	    /// <summary>
@@ -745,7 +745,7 @@ namespace Janus.Windows.TimeLine
 								return valueListItem.Image.Width;
 							else if (valueListItem.ImageIndex != -1)
 							{
-								ImageList imageList = TimeLine.GetImageList();
+								ImageList imageList = TimeLine.ImageListToUse;
 								// Every image in an ImageList has the same size, so the list's
 								// ImageSize gives the width without fetching the image.
 								if (imageList != null && valueListItem.ImageIndex < imageList.Images.Count)
@@ -757,7 +757,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (imageIndex != -1)
 					{
-						ImageList imageList = TimeLine.GetImageList();
+						ImageList imageList = TimeLine.ImageListToUse;
 						if (imageList != null && imageIndex < imageList.Images.Count)
 							return imageList.ImageSize.Width;
 					}
@@ -790,11 +790,11 @@ namespace Janus.Windows.TimeLine
 							if (valueListItem.Image != null)
 								return valueListItem.Image;
 							else if (valueListItem.ImageIndex != -1)
-								return TimeLine.GetImageList().Images[valueListItem.ImageIndex];
+								return TimeLine.ImageListToUse.Images[valueListItem.ImageIndex];
 						}
 					}
 					if (imageIndex != -1)
-						return TimeLine.GetImageList().Images[imageIndex];
+						return TimeLine.ImageListToUse.Images[imageIndex];
 				}
 				return null;
 			}

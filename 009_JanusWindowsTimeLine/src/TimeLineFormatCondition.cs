@@ -90,7 +90,7 @@ namespace Janus.Windows.TimeLine
             // Only values that differ from their defaults are written; Deserialize supplies the
             // same defaults for any key that is missing.
             if (this.Field != null)
-                info.AddValue("Field", this.Field.SerializationKey);
+                info.AddValue("Field", this.Field.Index);
             
             if (this.innerConditionOperator != ConditionOperator.Equal)
                 info.AddValue("ConditionOperator", this.innerConditionOperator);
@@ -303,12 +303,12 @@ namespace Janus.Windows.TimeLine
             // and keeps the default AllowMerge and ImageIndex.
             TimeLineFormatCondition newItem = new TimeLineFormatCondition(innerField, innerConditionOperator, innerConditionValue1, innerConditionValue2);
             newItem.innerEnabled = innerEnabled;
-            newItem.innerFormatStyle = FormatStyle.InnerValue();
+            newItem.innerFormatStyle = new TimeLineFormatStyle(FormatStyle);
             // The copied styles are pointed at the new condition so that changes to them refer to
             // the clone and not to the source.
             newItem.innerFormatStyle.owner = newItem;
             newItem.innerIndex = -1;
-            newItem.innerItemsBarFormatStyle = ItemsBarFormatStyle.InnerValue();
+            newItem.innerItemsBarFormatStyle = new TimeLineFormatStyle(ItemsBarFormatStyle);
             newItem.innerItemsBarFormatStyle.owner = newItem;
             newItem.innerKey = innerKey;
             return newItem;

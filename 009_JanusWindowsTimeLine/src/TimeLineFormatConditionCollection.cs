@@ -31,7 +31,7 @@ namespace Janus.Windows.TimeLine
                 // stored values are read into it.
                 InnerList.Add(condition);
                 condition.SetOwner(this);
-                condition.Index = i;
+                condition.innerIndex = i;
                 i++;
                 pv.DeserializeObject(condition);
                 pv = info["tlFormatCondition" + i.ToString()];
@@ -72,12 +72,12 @@ namespace Janus.Windows.TimeLine
 			// A condition may belong to only one collection at a time.
 			if (condition.Owner != null) throw new System.InvalidOperationException();
 			
-			if(condition.SetTimeLine(tLine) == false)
+			if(condition.IsValid(tLine) == false)
 				throw new System.ArgumentException();
 
 			// The index is the list count before adding, so it equals the condition's new
 			// position.
-			condition.Index = List.Count;
+			condition.innerIndex = List.Count;
 			InnerList.Add(condition);
 			condition.SetOwner(this);
 			OnColChanged();
@@ -96,7 +96,7 @@ namespace Janus.Windows.TimeLine
 					InnerList.Add(conditions[i]);
 					// Count already includes the condition just added, so its index is Count minus
 					// one.
-					conditions[i].Index = this.Count - 1;
+					conditions[i].innerIndex = this.Count - 1;
 					conditions[i].SetOwner(this);
 				}
 			}
@@ -137,7 +137,7 @@ namespace Janus.Windows.TimeLine
 		private void UpdateIndexes() 
 		{
 			for(int i = 0; i < Count; i++)
-				this[i].Index = i;
+				this[i].innerIndex = i;
 		}
 
 		/// <summary>
@@ -152,7 +152,7 @@ namespace Janus.Windows.TimeLine
 			foreach(TimeLineFormatCondition condition in this)
 			{
 				condition.SetOwner(null);
-				condition.Index = -1;
+				condition.innerIndex = -1;
 			}
 		}
 

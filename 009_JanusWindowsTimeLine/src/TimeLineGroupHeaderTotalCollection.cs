@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
 	/// a prefix, a suffix and a format; it belongs to at most one
 	/// TimeLineGroupHeaderTotalCollection at a time.
 	/// </summary>
-	public class TimeLineGroupHeaderTotal : IJanusXmlLayoutsSupport, JNSAL, Janus.Windows.Common.IJanusGroupHeaderTotal
+	public class TimeLineGroupHeaderTotal : IJanusXmlLayoutsSupport, JNSAL, JNSAA, Janus.Windows.Common.IJanusGroupHeaderTotal
 	{
 		private TimeLineGroupHeaderTotalCollection collection;
 		private TimeLineField field = null;
@@ -54,7 +54,7 @@ namespace Janus.Windows.TimeLine
 			{
 				filterCondition = new TimeLineFilterCondition();
 				// The back reference is set before the condition's own values are read.
-				filterCondition.agr = this;
+				filterCondition.owner = this;
 				p.DeserializeObject(filterCondition);
 			}
 			totalFormatMode = (FormatMode) JanusLayoutReader.GetPropertyValue(info, "TotalFormatMode", typeof (FormatMode), FormatMode.UseIFormattable);
@@ -72,8 +72,8 @@ namespace Janus.Windows.TimeLine
 		{
 			// The field is stored by its position, so a layout restored into a timeline whose
 			// field list has been reordered binds to whatever field now sits at that position.
-			if (field != null && field.afy != -1)
-				info.AddValue("f", field.afy);
+			if (field != null && field.Index != -1)
+				info.AddValue("f", field.Index);
 			if (aggregateFunction != AggregateFunction.None)
 				info.AddValue("AggregateFunction", aggregateFunction);
 			if (filterCondition != null)
@@ -195,7 +195,7 @@ namespace Janus.Windows.TimeLine
 		private void NotifyChanged()
 		{
 			if (TimeLine != null)
-				TimeLine.s();
+				TimeLine.InitializeValueLists();
 		}
 
 		[Description("Indicates the format to use when rendering total values.")]
@@ -492,7 +492,7 @@ namespace Janus.Windows.TimeLine
 
 		private void NotifyTimeLine()
 		{
-			timeLine.s();
+			timeLine.InitializeValueLists();
 		}
 
 		public int IndexOf(TimeLineGroupHeaderTotal groupHeaderTotal)

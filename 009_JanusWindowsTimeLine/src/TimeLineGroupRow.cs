@@ -214,7 +214,7 @@ namespace Janus.Windows.TimeLine
 
 					// Refresh the Timeline...
 					if ((timeLine != null))
-						timeLine.RefreshVisibleItems();
+						timeLine.RefreshGroupRows();
 				}
 			}
 			get { return groupDescriptor.Expanded; }
@@ -238,7 +238,7 @@ namespace Janus.Windows.TimeLine
 			{
 				foreach (TimeLineGroupHeaderTotal headerTotal in timeLine.GroupHeaderTotals)
 				{
-					if (headerTotal.Visible(timeLine))
+					if (headerTotal.IsValid(timeLine))
 					{
 						field = headerTotal.Field;
 						// A total with no field of its own falls back to the first field of the
@@ -322,7 +322,7 @@ namespace Janus.Windows.TimeLine
 				return null;
 
 			// Get widened items...
-			ArrayList items = nodes.GetWidenedItems();
+			ArrayList items = nodes.GetNodesList();
 
 			// Accumulators...
 			object val = null;
@@ -610,7 +610,7 @@ namespace Janus.Windows.TimeLine
 					if (node.Type == RowType.Group)
 					{
 						// Call TimeLine to get us the group...
-						groupRow = this.TimeLine.CreateTimeLineGroup(node.Value, node.Type.Index, this.GetGroupDescriptorNode().Level + 1, this.GetGroupDescriptorNode());
+						groupRow = new TimeLineGroupRow(node.Group, node.Item, node.Children, node, this.TimeLine, this);
 						groups.Add(groupRow);
 					}
 				}
@@ -644,8 +644,8 @@ namespace Janus.Windows.TimeLine
 
 				for (int i = 0; i < nodes.Count; i ++)
 				{
-					node = nodes.GetNodeAt(i);
-					objects.SetValue(node.Value, i);
+					node = nodes[i];
+					objects.SetValue(node.Item, i);
 				}
 
 				return objects;

@@ -149,7 +149,7 @@ namespace Janus.Windows.TimeLine
 			t.endTime = endTime;
 			if (formatStyle != null)
 			{
-				t.formatStyle = formatStyle.aqv();
+				t.formatStyle = new TimeLineFormatStyle(formatStyle);
 				t.formatStyle.owner = t;
 			}
 			t.key = key;

@@ -123,7 +123,7 @@ namespace Janus.Windows.TimeLine
                         // If the type cannot be resolved or the conversion throws, the raw value
                         // read from the layout is kept as the tag.
                         Type type = Type.GetType(tagTypeName);
-                        this.tag = PropertyValue.ConvertValue(tag, type);
+                        this.tag = PropertyValue.ConvertValue(tag.ToString(), type);
                     }
                     catch
                     {
@@ -215,6 +215,51 @@ namespace Janus.Windows.TimeLine
         private double _secondMinimumDuration = 0;
         private double _realDuration = 0;
         private int scrollTop = 0;
+
+        // Placement on the timescale, set by the TimeLine's lane pass (Record_Collect) and read
+        // when the items are laid out: the group level of the item's rows, its left edge and the
+        // right edge of its label or bar in intervals from MinDate, its lane within the group and
+        // the display index of the group's first lane.
+        internal int GroupIndex = 0;
+        internal double Position = 0;
+        internal double LaneEnd = 0;
+        internal int Lane = 0;
+        internal int FirstRow = 0;
+        /// <summary>
+        /// The blink state of the item the TimeLine's timer points at.
+        /// </summary>
+        internal bool TimerElapsed = false;
+        // Drag state: the laid-out position and span moved with the pointer, the pixel left and
+        // width of a resized item and the group level it is dragged to.
+        internal double DragPosition = 0;
+        internal double DragEndPosition = 0;
+        internal double DragDuration = 0;
+        internal double DragWidth = 0;
+        internal int DragLeft = 0;
+        internal int DragGroupLevel = -1;
+        internal int DragLevelOffset = 0;
+
+        /// <summary>
+        /// Level of the item's rows: one below the group they sit in.
+        /// </summary>
+        internal int Level
+        {
+            get { return this.GroupIndex + 1; }
+        }
+
+        /// <summary>
+        /// Puts the drag state back to the laid-out position, as when a drop is refused.
+        /// </summary>
+        internal void ReverseDragValues()
+        {
+            this.DragPosition = this.Position;
+            this.DragEndPosition = this.Position + this.RealDuration;
+            this.DragDuration = this.RealDuration;
+            this.DragWidth = this.RowItemWidth;
+            this.DragLeft = (int)this.proposedLayoutRectangle.Left;
+            this.DragGroupLevel = -1;
+            this.DragLevelOffset = 0;
+        }
 
         /// <summary>
         /// Initializes a new instance of the <see cref="TimeLineItem"/> class.
@@ -440,7 +485,7 @@ namespace Janus.Windows.TimeLine
 					
                 case GroupInterval.Alphabetical:
                     // Null values give an empty string rather than GroupEmptyString.
-                    if (TimeLineTable.IsNullValue(val) == false)
+                    if (Utilities.IsNullValue(val) == false)
                     {
                         string text = GetTextGroupValue(val, group);
                         // Only the first character of the formatted text is kept. Example: "Apple"
@@ -532,7 +577,7 @@ namespace Janus.Windows.TimeLine
               TimeLineValueListItem vli = f.ValueList[groupValue];
               if (vli == null)
               {
-                  if (TimeLineTable.IsNullValue(groupValue))
+                  if (Utilities.IsNullValue(groupValue))
                       return f.GroupEmptyString;
                   else
                       return groupValue.ToString();
@@ -542,7 +587,7 @@ namespace Janus.Windows.TimeLine
                   return vli.Text;
               }
           }
-          if (TimeLineTable.IsNullValue(groupValue))
+          if (Utilities.IsNullValue(groupValue))
               return f.GroupEmptyString;
           if (group.GroupFormatMode == FormatMode.UseIFormattable)
           {
@@ -564,7 +609,7 @@ namespace Janus.Windows.TimeLine
               return groupValue;
           
           object ret = null;
-          if (TimeLineTable.IsNullValue(groupValue) == false && groupValue is System.DateTime == false)
+          if (Utilities.IsNullValue(groupValue) == false && groupValue is System.DateTime == false)
           {
               try
               {
@@ -643,7 +688,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         public bool ShouldSerializeItemBarFormatStyle()
         {
-            return this.itemBarFormatStyle != null && this.itemBarFormatStyle.IsReset == false;
+            return this.itemBarFormatStyle != null && this.itemBarFormatStyle.IsResourceEmpty() == false;
         }
             
         /// <summary>
@@ -673,7 +718,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         public bool ShouldSerializeFormatStyle()
         {
-            return this.formatStyle != null && this.formatStyle.IsReset == false;
+            return this.formatStyle != null && this.formatStyle.IsResourceEmpty() == false;
         }
 
         /// <summary>
@@ -767,13 +812,13 @@ namespace Janus.Windows.TimeLine
         internal void OnItemChanged(ItemChange change)
         {
             if (this.TimeLine != null)
-                this.TimeLine.OnItemChanged(this, change);
+                this.TimeLine.RaiseItemChanged(this, change);
         }
 
         internal void OnItemChanging(ItemChangeCancelEventArgs args)
         {
             if (this.TimeLine != null)
-                this.TimeLine.OnItemChanging(args);
+                this.TimeLine.RaiseItemChanging(args);
         }
 
         /// <summary>
@@ -933,6 +978,11 @@ namespace Janus.Windows.TimeLine
             item.rowHeight = this.rowHeight;
             item.minimumDuration = this.minimumDuration;
             item._secondMinimumDuration = this._secondMinimumDuration;
+            item.GroupIndex = this.GroupIndex;
+            item.Position = this.Position;
+            item.LaneEnd = this.LaneEnd;
+            item.Lane = this.Lane;
+            item.FirstRow = this.FirstRow;
 
             // The internal copy remembers its source so that RestoreBoundProperties and DataRow
             // can reach it.
@@ -1057,7 +1107,7 @@ namespace Janus.Windows.TimeLine
                 // rounding.
                 itemBarRect.Height = 7;
                 itemBarRect.Width = this.RowItemWidth;
-                Rectangle r = TimeLineUtil.GetIntRect(itemBarRect);
+                Rectangle r = Utilities.ToRectangle(itemBarRect);
                 if (r.Width <= 0)
                     r.Width = 1;
                 return r;

@@ -816,8 +816,8 @@ namespace Janus.Windows.TimeLine
                         {
                             foreach (Janus.Windows.TimeLine.Internal.RowNode item in row.Node.Children)
                             {
-                                item.a().b(printedRows.Count);
-                                printedItems.Add(item.a().are());
+                                item.Record.FirstRow = printedRows.Count;
+                                printedItems.Add(item.Record.CloneTimeLineItem());
                             }
                         }
                     }
@@ -836,8 +836,8 @@ namespace Janus.Windows.TimeLine
             {
                 foreach (Janus.Windows.TimeLine.Internal.RowNode item in timeLine.groupBuilder.Children)
                 {
-                    item.a().b(0);
-                    printedItems.Add(item.a().are());
+                    item.Record.FirstRow = 0;
+                    printedItems.Add(item.Record.CloneTimeLineItem());
                 }
             }
         }
@@ -1016,7 +1016,7 @@ namespace Janus.Windows.TimeLine
             foreach (Janus.Windows.TimeLine.Internal.RowNode node in nodes)
             {
                 item = node.Record;
-                item.a(level);
+                item.GroupIndex = level;
                 startValue = item.StartTime;
                 endTime = item.EndTime;
                 // Items without a start time are skipped and produce no row.
@@ -1032,10 +1032,10 @@ namespace Janus.Windows.TimeLine
                     {
 
                     }
-                    position = timeLine.a(timeLine.MinDate, startTime);
+                    position = timeLine.DateTimeToPixelX(timeLine.MinDate, startTime);
                     if (timeLine.ShowLabel)
                     {
-                        label = timeLine.m(item);
+                        label = timeLine.GenerateItemText(item);
                     }
                     bool needsNewRow = true;
                     foreach (Janus.Windows.TimeLine.Internal.JNSS lane in lanes)
@@ -1043,19 +1043,19 @@ namespace Janus.Windows.TimeLine
                         if (singleRow || lane.a() <= position)
                         {
                             needsNewRow = false;
-                            duration = timeLine.a(startTime, endTime);
+                            duration = timeLine.DateTimeToPixelX(startTime, endTime);
                             // The label width in pixels is converted to interval units so it is
                             // comparable with positions.
-                            lane.a(position + timeLine.a(g, label, item, format, style) / width);
-                            item.c(duration);
+                            lane.a(position + timeLine.MeasureString(g, label, item, format, style) / width);
+                            item.RealDuration = duration;
                             // The lane end is whichever is further, the label or the bar.
                             if (duration + position > lane.a())
                             {
                                 lane.a(duration + position);
                             }
-                            item.d(lane.a());
-                            item.a(position);
-                            item.d(lane.a());
+                            item.LaneEnd = lane.a();
+                            item.Position = position;
+                            item.Lane = lane.b();
                             break;
                         }
                     }
@@ -1065,20 +1065,20 @@ namespace Janus.Windows.TimeLine
                         newRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Record, level, parent);
                         if (hasRowHeaders && parent != null)
                         {
-                            TimeLineGroupRow groupRow = timeLine.a(parent.Node.Item, level, parent.Parent);
+                            TimeLineGroupRow groupRow = timeLine.GetGroupRow(parent.Node.Item, level, parent.Parent);
                             newRow.GroupRow = groupRow;
                         }
                         JNSS newLane = lanes.a();
-                        duration = timeLine.a(startTime, endTime);
-                        newLane.a(position + timeLine.a(g, label, item, format, style) / width);
-                        item.c(duration);
+                        duration = timeLine.DateTimeToPixelX(startTime, endTime);
+                        newLane.a(position + timeLine.MeasureString(g, label, item, format, style) / width);
+                        item.RealDuration = duration;
                         if (duration + position > newLane.a())
                         {
                             newLane.a(duration + position);
                         }
-                        item.d(newLane.a());
-                        item.a(position);
-                        item.d(newLane.a());
+                        item.LaneEnd = newLane.a();
+                        item.Position = position;
+                        item.Lane = newLane.b();
                         rows.Add(newRow);
                     }
                 }
@@ -1258,7 +1258,7 @@ namespace Janus.Windows.TimeLine
                 clip = null;
                 // Items get their own clip. It starts at the item area's left edge and just below
                 // the scale, so item bars never overdraw the scale or the row headers.
-                int itemsLeft = timeLine.f(printBounds.Left);
+                int itemsLeft = timeLine.GetItemsAreaLeft(printBounds.Left);
                 clip = new Region(new Rectangle(itemsLeft, ((ScrollableBase)timeLine).Margin + bounds.Top + 1, bounds.Right - itemsLeft, bounds.Height - ((ScrollableBase)timeLine).Margin));
                 e.Graphics.Clip = clip;
                 PaintItems(e.Graphics, format, printBounds);
@@ -1333,15 +1333,15 @@ namespace Janus.Windows.TimeLine
             // Item text is bottom-aligned while items paint. It is set back to Center afterwards
             // because the same format is shared with the headers.
             stringFormat.LineAlignment = StringAlignment.Far;
-            TimeLineFormatStyle itemStyle = new TimeLineFormatStyle(timeLine.ItemsFormatStyle, timeLine.F(), timeLine.D(), timeLine.E());
-            TimeLineFormatStyle barStyle = new TimeLineFormatStyle(timeLine.ItemsBarFormatStyle, timeLine.F(), timeLine.D(), timeLine.E());
-            int itemsLeft = timeLine.f(printBounds.Left);
+            TimeLineFormatStyle itemStyle = new TimeLineFormatStyle(timeLine.ItemsFormatStyle, timeLine.ResolvedAlpha, timeLine.ResolvedBackColorAlphaMode, timeLine.ResolvedForeColorAlphaMode);
+            TimeLineFormatStyle barStyle = new TimeLineFormatStyle(timeLine.ItemsBarFormatStyle, timeLine.ResolvedAlpha, timeLine.ResolvedBackColorAlphaMode, timeLine.ResolvedForeColorAlphaMode);
+            int itemsLeft = timeLine.GetItemsAreaLeft(printBounds.Left);
             TimeLineFormatStyle plainStyle = new TimeLineFormatStyle();
             plainStyle.ForeColor = System.Drawing.Color.Black;
             plainStyle.BackColor = System.Drawing.Color.White;
             foreach (TimeLineItem item in items)
             {
-                if (item.b())
+                if (item.Visible_)
                 {
                     System.Drawing.Rectangle visibleBounds = System.Drawing.Rectangle.Intersect(bounds, Utilities.ToRectangle(item.proposedLayoutRectangle));
                     if (!visibleBounds.IsEmpty)

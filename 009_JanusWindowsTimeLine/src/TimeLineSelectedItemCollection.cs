@@ -85,7 +85,7 @@ namespace Janus.Windows.TimeLine
                     {
                         // Entries without an Item are taken to be group rows; an entry with
                         // neither set would throw here.
-                        item.GroupRow.TryActivateSelect();
+                        item.GroupRow.SelectedInternal();
                     }
                 }
                 this.selectedItems.Clear();
@@ -117,7 +117,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    item.GroupRow.TryActivateSelect();
+                    item.GroupRow.SelectedInternal();
                 }
                 this.selectedItems.Remove(item);
                 InvalidateTimeLine();
@@ -174,7 +174,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    item.GroupRow.TryActivateSelect();
+                    item.GroupRow.SelectedInternal();
                 }
                 this.selectedItems.Add(item);
                 InvalidateTimeLine();

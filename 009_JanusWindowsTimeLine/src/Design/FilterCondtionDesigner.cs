@@ -181,7 +181,7 @@ namespace Janus.Windows.TimeLine.Design
 			// Border is inset 4 pixels left and right, and the text another 4 on every side inside
 			// it.
 			rect.Inflate(-4,0);
-			TimeLineUtil.DrawBorderIndent(e.Graphics, System.Drawing.SystemPens.ControlDark, rect);
+			Utilities.DrawRectangleBorder(e.Graphics, System.Drawing.SystemPens.ControlDark, rect);
 			rect.Inflate(-4,-4);
 			brush = null;
 			if (this.condition != null) {

@@ -165,6 +165,20 @@ namespace Janus.Windows.TimeLine.Internal
 			get { return this.Type == RowType.SourceRow ? null : ((RowNode) this.parent).children; }
 		}
 
+		/// <summary>
+		/// Number of rows above this one: 0 for the source row, 1 for a first-level group.
+		/// </summary>
+		public int Level
+		{
+			get
+			{
+				int level = 0;
+				for (RowNode node = this.ParentNode; node != null; node = node.ParentNode)
+					level++;
+				return level;
+			}
+		}
+
 		public int Index
 		{
 			get{ return index;}
@@ -232,7 +246,7 @@ namespace Janus.Windows.TimeLine.Internal
 				if(this.ParentNode.Type == RowType.Group)
 				{
 					// Flags the control that the group structure changed.
-					this.Tree.aak = true;
+					this.Tree.groupsChanged = true;
 					this.ParentNode.RemoveFromParent(this);
 					return;
 				}

@@ -271,7 +271,7 @@ namespace Janus.Windows.TimeLine.Internal
 		private RowNode CreateGroupRow(object val, bool expanded)
 		{
 			RowNode newNode = new RowNode(this.parentNode, RowType.Group, val, expanded);
-			this.parentNode.Tree.aak = true;
+			this.parentNode.Tree.groupsChanged = true;
 			return newNode;
 		}
 
@@ -309,7 +309,7 @@ namespace Janus.Windows.TimeLine.Internal
 					bool expanded = false;
 					if(group.Index == this.parentNode.Tree.Groups.Count - 1 && this.parentNode.Tree.ShowLastGroupAsRowHeader == true)
 					{
-						expanded = this.parentNode.Tree.l() == GroupMode.Expanded;
+						expanded = this.parentNode.Tree.GetRowHeaderGroupMode() == GroupMode.Expanded;
 					}
 					else
 					{

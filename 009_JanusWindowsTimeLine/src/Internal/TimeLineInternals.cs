@@ -49,12 +49,12 @@ namespace Janus.Windows.TimeLine.Internal
             {
                 // A null row gives a null item, which is compared as a null value rather than
                 // throwing.
-                tmpcell = ((Row)x).Item;
+                tmpcell = ((RowNode)x).Record;
             }
             TimeLineItem tmpcell1 = null;
             if (y != null)
             {
-                tmpcell1 = ((Row)y).Item;
+                tmpcell1 = ((RowNode)y).Record;
             }
             object x1 = null;
             object y1 = null;
@@ -67,12 +67,12 @@ namespace Janus.Windows.TimeLine.Internal
                     TimeLineField field = tlGroup.Field;
 
                     if (tmpcell != null)
-                        x1 = tmpcell.GetValue(tlGroup);
+                        x1 = tmpcell.GetValue(field);
                     else
                         x1 = null;
 
                     if (tmpcell1 != null)
-                        y1 = tmpcell1.GetValue(tlGroup);
+                        y1 = tmpcell1.GetValue(field);
                     else
                         y1 = null;
 
@@ -86,7 +86,7 @@ namespace Janus.Windows.TimeLine.Internal
                         if (y1 != null)
                             y1 = this.tl.GetItemFieldFormattedValue(y1, field);
                     }
-                    result = ListBoxUtils.Compare(x1, y1, null, tlGroup.GroupInterval);
+                    result = Utilities.CompareByInterval(x1, y1, null, tlGroup.GroupInterval);
                     if (result != 0)
                     {
                         // Only group keys honor descending order; start time and ID always sort
@@ -106,16 +106,16 @@ namespace Janus.Windows.TimeLine.Internal
             else
                 y1 = null;
 
-            result = ListBoxUtils.Compare(x1, y1, null);
+            result = Utilities.Compare(x1, y1, null);
             if (result != 0)
                 return result;
 
-            // Rows with equal start times fall back to ID so their order is stable; if either item
+            // Rows with equal start times fall back to their index in the collection so their order is stable; if either item
             // is null the start time result is returned.
             if (tmpcell != null && tmpcell1 != null)
             {
-                DateTime xDate = tmpcell.ID;
-                DateTime yDate = tmpcell1.ID;
+                int xDate = tmpcell.indexInCollection;
+                int yDate = tmpcell1.indexInCollection;
 
                 return xDate.CompareTo(yDate);
             }

@@ -1,0 +1,54 @@
+using System.Collections;
+
+namespace Janus.Windows.TimeLine.Internal
+{
+	/// <summary>
+	/// One lane of a group's records: the right edge (in intervals from MinDate) reached by the
+	/// items placed in it so far, and its position among the group's lanes.
+	/// </summary>
+	internal class JNSS
+	{
+		private double end;
+		private int index;
+
+		internal JNSS(int index)
+		{
+			this.index = index;
+		}
+
+		internal double a()
+		{
+			return end;
+		}
+
+		internal void a(double value)
+		{
+			end = value;
+		}
+
+		internal int b()
+		{
+			return index;
+		}
+	}
+
+	/// <summary>
+	/// The lanes of one group, in the order they were opened; a() opens the next one.
+	/// </summary>
+	internal class JNST : IEnumerable
+	{
+		private ArrayList lanes = new ArrayList();
+
+		internal JNSS a()
+		{
+			JNSS lane = new JNSS(lanes.Count);
+			lanes.Add(lane);
+			return lane;
+		}
+
+		public IEnumerator GetEnumerator()
+		{
+			return lanes.GetEnumerator();
+		}
+	}
+}
