@@ -184,3 +184,26 @@ SELECT AB.ABookUniqueCode, AB.ABookFileAs, AB.ABookFirstName, AB.ABookLastName, 
 FROM tblAddressBook AB
 LEFT JOIN tblABookLocation L ON L.ABookUniqueCode_FK = AB.ABookUniqueCode AND L.ABookLocationDefault = 1
 GO
+
+-- Each quote (table 10), bid (11) and lease offer (12) with its financing, brokerage or leasing, its own amount
+-- (OfferAmount: a quote's received quote, else the amount requested; a bid's buyer last price; a lease offer's tenant
+-- last price, else the landlord's last price) and the amount a commission is figured on, as the deal summary figures
+-- it (BusinessAmount: the own amount, else the financing's loan amount or the brokerage's asking price).
+-- usp_GetBusinessAmount and udf_GetHighestQuoteBidOffer read it.
+CREATE VIEW [dbo].[vw_QuoteBidOfferBusinessAmount] AS
+SELECT 10 AS TableUC_FK, Q.DealFinancingQuoteUC AS RecordUC_FK, Q.DealFinancingQuoteDealFinancingUC_FK AS DealSpecificUC_FK,
+	Q.DealFinancingQuoteDeleted AS Deleted,
+	COALESCE(NULLIF(Q.DealFinancingQuoteReceivedQuote, 0), NULLIF(Q.DealFinancingQuoteAmountRequested, 0), 0) AS OfferAmount,
+	COALESCE(NULLIF(Q.DealFinancingQuoteReceivedQuote, 0), NULLIF(Q.DealFinancingQuoteAmountRequested, 0), F.DealFinancingLoanAmount, 0) AS BusinessAmount
+FROM tblDealFinancingQuote Q LEFT JOIN tblDealFinancing F ON F.DealFinancingUC = Q.DealFinancingQuoteDealFinancingUC_FK
+UNION ALL
+SELECT 11, B.DealBrokerageBidUC, B.DealBrokerageBidDealBrokerageUC_FK, B.DealBrokerageBidDeleted,
+	ISNULL(B.DealBrokerageBidBuyerLastPrice, 0),
+	COALESCE(NULLIF(B.DealBrokerageBidBuyerLastPrice, 0), DB.DealBrokerageAskingPrice, 0)
+FROM tblDealBrokerageBid B LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageUC = B.DealBrokerageBidDealBrokerageUC_FK
+UNION ALL
+SELECT 12, O.DealLeasingOfferUC, O.DealLeasingOfferDealLeasingUC_FK, O.DealLeasingOfferDeleted,
+	COALESCE(NULLIF(O.DealLeasingOfferTenantLastPrice, 0), O.DealLeasingOfferLandlordLastPrice, 0),
+	COALESCE(NULLIF(O.DealLeasingOfferTenantLastPrice, 0), O.DealLeasingOfferLandlordLastPrice, 0)
+FROM tblDealLeasingOffer O
+GO

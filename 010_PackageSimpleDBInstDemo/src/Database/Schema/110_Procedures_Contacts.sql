@@ -1321,14 +1321,7 @@ SELECT AB.ABookUniqueCode, AB.ABookSalutation, AB.ABookFirstName, AB.ABookMiddle
 	L.ABookLocationWhoEdit, L.ABookLocationEditDTStamp, L.ABookLocationDefault, LT.ABookLocationTypeUC,
 	LT.ABookLocationTypeDescription, ET.ABookEntryTypeDescription, S.StatusCode, S.StatusDescription, S.StatusType,
 	MC.ABookFileAs AS MainContactFileAsName,
-	CASE MC.ABookMainPhoneField
-		WHEN 'PhoneAssistant' THEN MC.PhoneAssistant WHEN 'PhoneBusiness1' THEN MC.PhoneBusiness1
-		WHEN 'PhoneBusiness2' THEN MC.PhoneBusiness2 WHEN 'PhoneCallback' THEN MC.PhoneCallback WHEN 'PhoneCar' THEN MC.PhoneCar
-		WHEN 'PhoneCompany' THEN MC.PhoneCompany WHEN 'PhoneHome' THEN MC.PhoneHome WHEN 'PhoneHome2' THEN MC.PhoneHome2
-		WHEN 'PhoneISDN' THEN MC.PhoneISDN WHEN 'PhoneMobile' THEN MC.PhoneMobile WHEN 'PhoneOther' THEN MC.PhoneOther
-		WHEN 'PhonePager' THEN MC.PhonePager WHEN 'PhonePrimary' THEN MC.PhonePrimary WHEN 'PhoneRadio' THEN MC.PhoneRadio
-		WHEN 'PhoneTelex' THEN MC.PhoneTelex WHEN 'PhoneTTYTDD' THEN MC.PhoneTTYTDD
-		ELSE MC.PhoneBusiness1 END AS MainContactMainPhone,
+	dbo.udf_GetMainPhone(MC.ABookUniqueCode) AS MainContactMainPhone,
 	MC.Email1 AS MainContactMainEmail,
 	MC.PhoneBusinessFax AS MainContactMainFax
 FROM tblAddressBook AB
@@ -1564,19 +1557,11 @@ AS
 SELECT ABookNotes FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
 GO
 
--- The phone the contact's ABookMainPhoneField names (the first business phone when it names none).
+-- The phone the contact's ABookMainPhoneField names (udf_GetMainPhone).
 CREATE PROCEDURE usp_GetABookMainPhoneNumber
 	@ABookUniqueCode int
 AS
-SELECT CASE ABookMainPhoneField
-		WHEN 'PhoneAssistant' THEN PhoneAssistant WHEN 'PhoneBusiness1' THEN PhoneBusiness1
-		WHEN 'PhoneBusiness2' THEN PhoneBusiness2 WHEN 'PhoneBusinessFax' THEN PhoneBusinessFax WHEN 'PhoneCallback' THEN PhoneCallback
-		WHEN 'PhoneCar' THEN PhoneCar WHEN 'PhoneCompany' THEN PhoneCompany WHEN 'PhoneHome' THEN PhoneHome
-		WHEN 'PhoneHome2' THEN PhoneHome2 WHEN 'PhoneHomeFax' THEN PhoneHomeFax WHEN 'PhoneISDN' THEN PhoneISDN
-		WHEN 'PhoneMobile' THEN PhoneMobile WHEN 'PhoneOther' THEN PhoneOther WHEN 'PhoneOtherFax' THEN PhoneOtherFax
-		WHEN 'PhonePager' THEN PhonePager WHEN 'PhonePrimary' THEN PhonePrimary WHEN 'PhoneRadio' THEN PhoneRadio
-		WHEN 'PhoneTelex' THEN PhoneTelex WHEN 'PhoneTTYTDD' THEN PhoneTTYTDD
-		ELSE PhoneBusiness1 END AS MainPhone
+SELECT dbo.udf_GetMainPhone(ABookUniqueCode) AS MainPhone
 FROM tblAddressBook WHERE ABookUniqueCode = @ABookUniqueCode
 GO
 
@@ -1615,13 +1600,7 @@ AS
 SELECT AB.ABookUniqueCode, AB.ABookEntityTypeUC_FK, AB.ABookCompanyEntityCode, AB.ABookCompanyEntityDescription,
 	AB.ABookCompanyEntityTollFreeNumber, AB.ABookMainContactUC_FK, AB.ABookAddressToContactUC_FK, AB.ABookOwningEntityTypeUC_FK,
 	MC.ABookFileAs AS MainContactFileAsName,
-	CASE MC.ABookMainPhoneField
-		WHEN 'PhoneAssistant' THEN MC.PhoneAssistant WHEN 'PhoneBusiness2' THEN MC.PhoneBusiness2 WHEN 'PhoneCallback' THEN MC.PhoneCallback
-		WHEN 'PhoneCar' THEN MC.PhoneCar WHEN 'PhoneCompany' THEN MC.PhoneCompany WHEN 'PhoneHome' THEN MC.PhoneHome
-		WHEN 'PhoneHome2' THEN MC.PhoneHome2 WHEN 'PhoneISDN' THEN MC.PhoneISDN WHEN 'PhoneMobile' THEN MC.PhoneMobile
-		WHEN 'PhoneOther' THEN MC.PhoneOther WHEN 'PhonePager' THEN MC.PhonePager WHEN 'PhonePrimary' THEN MC.PhonePrimary
-		WHEN 'PhoneRadio' THEN MC.PhoneRadio WHEN 'PhoneTelex' THEN MC.PhoneTelex WHEN 'PhoneTTYTDD' THEN MC.PhoneTTYTDD
-		ELSE MC.PhoneBusiness1 END AS MainContactMainPhone,
+	dbo.udf_GetMainPhone(MC.ABookUniqueCode) AS MainContactMainPhone,
 	MC.Email1 AS MainContactMainEmail,
 	MC.PhoneBusinessFax AS MainContactMainFax
 FROM tblAddressBook AB

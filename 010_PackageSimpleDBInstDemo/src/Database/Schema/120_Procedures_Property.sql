@@ -740,26 +740,14 @@ WHERE CA.CustomAttributeTableUC_FK = @TableUC AND CA.CustomAttributeRecordUC_FK 
 ORDER BY CA.CustomAttributeFieldOrder
 GO
 
--- The values of a record as text, by the field's data type (FenriLio eCustomFieldDataTypes): currency as $1,234.50,
--- percent with %, yes/no as Yes or No, a lookup as its item's name, a date as mm/dd/yyyy, others as stored.
+-- The values of a record as text, by the field's data type (udf_GetCustomFieldFormattedValue).
 CREATE PROCEDURE usp_GetCustomAttributeFieldValuesOnRecord
 	@TableUC int,
 	@RecordUC int,
 	@FieldName varchar(50) = NULL
 AS
 SELECT F.CustomAttributeFieldName AS Field,
-	CASE
-		WHEN ISNULL(CA.CustomAttributeFieldValue, '') = '' THEN ''
-		WHEN F.CustomAttributeFieldDataTypeUC_FK = 4 AND ISNUMERIC(CA.CustomAttributeFieldValue) = 1
-			THEN '$' + CONVERT(varchar(50), CAST(CA.CustomAttributeFieldValue AS money), 1)
-		WHEN F.CustomAttributeFieldDataTypeUC_FK = 5 THEN CA.CustomAttributeFieldValue + '%'
-		WHEN F.CustomAttributeFieldDataTypeUC_FK = 6 THEN CASE WHEN CA.CustomAttributeFieldValue IN ('1', 'True', 'Yes') THEN 'Yes' ELSE 'No' END
-		WHEN F.CustomAttributeFieldDataTypeUC_FK IN (7, 8) THEN ISNULL((SELECT TOP 1 D.CustomAttributeFieldLookupListDataName
-			FROM tblCustomAttributeFieldLookupListData D
-			WHERE CAST(D.CustomAttributeFieldLookupListDataUC AS varchar(20)) = CA.CustomAttributeFieldValue), CA.CustomAttributeFieldValue)
-		WHEN F.CustomAttributeFieldDataTypeUC_FK = 9 AND ISDATE(CA.CustomAttributeFieldValue) = 1
-			THEN CONVERT(varchar(10), CAST(CA.CustomAttributeFieldValue AS datetime), 101)
-		ELSE CA.CustomAttributeFieldValue END AS FormattedValue
+	dbo.udf_GetCustomFieldFormattedValue(CA.CustomAttributeFieldValue, F.CustomAttributeFieldDataTypeUC_FK) AS FormattedValue
 FROM tblCustomAttributes CA
 INNER JOIN tblCustomAttributeFields F ON F.CustomAttributeFieldUC = CA.CustomAttributeFieldUC_FK
 WHERE CA.CustomAttributeTableUC_FK = @TableUC AND CA.CustomAttributeRecordUC_FK = @RecordUC

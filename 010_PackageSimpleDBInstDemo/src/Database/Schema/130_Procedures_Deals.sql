@@ -1469,26 +1469,12 @@ AS
 SELECT * FROM tblCommissionDetails WHERE CommissionDetailsCommissionUC_FK = @CommissionUC_FK ORDER BY CommissionDetailsUC
 GO
 
--- The amount a commission is figured on, as the deal summary figures it: a bid's buyer last price, else the
--- brokerage's asking price; a quote's received quote, else the amount requested, else the financing's loan amount;
--- a lease offer's tenant last price, else the landlord's last price.
+-- The amount a commission is figured on, as the deal summary figures it (vw_QuoteBidOfferBusinessAmount).
 CREATE PROCEDURE usp_GetBusinessAmount
 	@TableUC_FK int,
 	@RecordUC_FK int
 AS
-IF @TableUC_FK = 11
-	SELECT COALESCE(NULLIF(B.DealBrokerageBidBuyerLastPrice, 0), DB.DealBrokerageAskingPrice, 0) AS BusinessAmount
-	FROM tblDealBrokerageBid B LEFT JOIN tblDealBrokerage DB ON DB.DealBrokerageUC = B.DealBrokerageBidDealBrokerageUC_FK
-	WHERE B.DealBrokerageBidUC = @RecordUC_FK
-ELSE IF @TableUC_FK = 10
-	SELECT COALESCE(NULLIF(Q.DealFinancingQuoteReceivedQuote, 0), NULLIF(Q.DealFinancingQuoteAmountRequested, 0), F.DealFinancingLoanAmount, 0) AS BusinessAmount
-	FROM tblDealFinancingQuote Q LEFT JOIN tblDealFinancing F ON F.DealFinancingUC = Q.DealFinancingQuoteDealFinancingUC_FK
-	WHERE Q.DealFinancingQuoteUC = @RecordUC_FK
-ELSE IF @TableUC_FK = 12
-	SELECT COALESCE(NULLIF(O.DealLeasingOfferTenantLastPrice, 0), O.DealLeasingOfferLandlordLastPrice, 0) AS BusinessAmount
-	FROM tblDealLeasingOffer O WHERE O.DealLeasingOfferUC = @RecordUC_FK
-ELSE
-	SELECT CAST(0 AS money) AS BusinessAmount WHERE 1 = 0
+SELECT BusinessAmount FROM vw_QuoteBidOfferBusinessAmount WHERE TableUC_FK = @TableUC_FK AND RecordUC_FK = @RecordUC_FK
 GO
 
 -- The pooled deal (DealUC) that the quote, bid or lease offer belongs to.

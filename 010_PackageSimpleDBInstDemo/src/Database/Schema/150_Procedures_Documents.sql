@@ -240,10 +240,8 @@ SET @ABookUCs = ISNULL(@ABookUCs, '')
 SET @TeamString = ISNULL(@TeamString, '0')
 SET @DocumentUCList = ISNULL(@DocumentUCList, '')
 SELECT D.*,
-	CASE D.DocumentTableUC_FK WHEN 1 THEN AB.ABookFileAs WHEN 2 THEN P.PropertyFileAsName WHEN 3 THEN DL.DealName END
-		AS DocumentRelatedItem,
-	CASE WHEN CHARINDEX('.', REVERSE(ISNULL(D.DocumentPath, ''))) > 0
-		THEN RIGHT(D.DocumentPath, CHARINDEX('.', REVERSE(D.DocumentPath)) - 1) ELSE '' END AS DocExt
+	dbo.udf_GetDocumentRelation(D.DocumentRecordUC_FK, D.DocumentTableUC_FK) AS DocumentRelatedItem,
+	dbo.udf_GetFilePathExtension(D.DocumentPath) AS DocExt
 FROM tblDocuments D
 	LEFT JOIN tblAddressBook AB ON D.DocumentTableUC_FK = 1 AND AB.ABookUniqueCode = D.DocumentRecordUC_FK
 	LEFT JOIN tblProperty P ON D.DocumentTableUC_FK = 2 AND P.PropertyUC = D.DocumentRecordUC_FK
