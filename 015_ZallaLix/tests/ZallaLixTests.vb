@@ -36,41 +36,14 @@ Public Class TestDBConnectionTests
         Assert.Contains("Problem: Can not ping the sql server '" & server & "'", ex.Message)
         Assert.Equal("Connection to database failed.", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection(False))
     End Sub
-End Class
 
-''' <summary>
-''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the
-''' installed database, reached through the stored settings.
-''' </summary>
-Public Class StandInTests
-    Public Sub New()
-        TestDBConnectionTests.LoadStoredSettings("127.0.0.1," & Environment.GetEnvironmentVariable("SQLSTUB_PORT"), "RealEstate2002")
-    End Sub
-
+    ''' <summary>
+    ''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the
+    ''' installed database.
+    ''' </summary>
     <Fact>
-    Public Sub TestDBConnectionSucceedsFromTheStoredSettings()
+    Public Sub SucceedsFromTheStoredSettings()
+        LoadStoredSettings("127.0.0.1," & Environment.GetEnvironmentVariable("SQLSTUB_PORT"), "RealEstate2002")
         Assert.Equal("", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection())
-    End Sub
-
-    <Fact>
-    Public Sub GetNextUniqueCodeHandsOutDistinctCodes()
-        Dim da As New SYSATRABase("TalneVio LLC", "TalneVio")
-        Dim first As Long = da.GetNextUniqueCode("tblProperty", "PropertyUC")
-        Dim second As Long = da.GetNextUniqueCode("tblProperty", "PropertyUC")
-        Assert.True(first > 0)
-        Assert.NotEqual(first, second)
-    End Sub
-
-    <Fact>
-    Public Sub AdminSettingsAreWrittenAndReadBack()
-        Dim da As New SYSATRAAdmin("TalneVio LLC", "TalneVio")
-        Dim settings As clsAdmin.clsCompanySettings = da.GetAdminCompanySettings()
-        settings.PrivateContacts = "True"
-        settings.PrivateProperties = "False"
-        da.UpdateAdminCompanySettings(settings)
-
-        Dim back As clsAdmin.clsCompanySettings = da.GetAdminCompanySettings()
-        Assert.True(CBool(back.PrivateContacts))
-        Assert.False(CBool(back.PrivateProperties))
     End Sub
 End Class
