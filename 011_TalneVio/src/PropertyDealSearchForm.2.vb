@@ -240,19 +240,19 @@ Partial Public Class PropertyDealSearchForm
 #Region " Criteria Choosers "
 
     Private Sub cmdCity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCity.Click
-        ChooseIntoTextBox(txtCity, "SELECT DISTINCT City AS Display FROM tblCity ORDER BY City", "Cities")
+        ChooseIntoTextBox(txtCity, "SELECT DISTINCT City AS Display FROM tblCity ORDER BY Display", "Cities")
     End Sub
 
     Private Sub cmdState_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdState.Click
-        ChooseIntoTextBox(txtState, "SELECT DISTINCT StateCode AS Display FROM tblState ORDER BY StateCode", "States")
+        ChooseIntoTextBox(txtState, "SELECT DISTINCT StateCode AS Display FROM tblState ORDER BY Display", "States")
     End Sub
 
     Private Sub cmdPropertyClassification_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPropertyClassification.Click
-        ChooseIntoTextBox(txtPropertyClassification, "SELECT DISTINCT PropertyClassificationType AS Display FROM tblPropertyClassification ORDER BY PropertyClassificationType", "Property Classifications")
+        ChooseIntoTextBox(txtPropertyClassification, "SELECT DISTINCT PropertyClassificationType AS Display FROM tblPropertyClassification ORDER BY Display", "Property Classifications")
     End Sub
 
     Private Sub cmdStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStatus.Click
-        ChooseIntoTextBox(txtStatus, "SELECT DISTINCT StatusDescription AS Display FROM tblStatus WHERE StatusType IN ('FinancingDeal', 'BrokerageDeal', 'LeasingDeal') ORDER BY StatusDescription", "Statuses")
+        ChooseIntoTextBox(txtStatus, "SELECT DISTINCT StatusDescription AS Display FROM tblStatus WHERE StatusType IN ('FinancingDeal', 'BrokerageDeal', 'LeasingDeal') ORDER BY Display", "Statuses")
     End Sub
 
     ''' <summary>
