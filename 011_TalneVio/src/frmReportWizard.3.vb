@@ -239,7 +239,7 @@ Partial Public Class frmReportWizard
         ' otherwise the list should be chechedout only their own ones.
         grdUsers.Enabled = False
         ' The user list and its buttons start disabled for everyone. The security right below only
-        ' makes them visible, and they stay disabled.
+        ' makes them visible; choosing someone else's contacts enables them.
         cmdCheckAllUsers.Enabled = False
         cmdUncheckAllUsers.Enabled = False
 
