@@ -120,16 +120,16 @@ Public Class frmAdminEmailSettings
         With ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings
 
             Select Case .SystemNotifications
-                Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eSRServer
+                Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eTalneVio
                     optSysSRserver.Checked = True
-                Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eCompanyServer
+                Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eMyCompany
                     optSysCompanyServer.Checked = True
             End Select
 
             Select Case .ExternalEmails
-                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eSRServer
+                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eTalneVio
                     optExtSRServer.Checked = True
-                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompanyServer
+                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompany
                     optExtCompanyServer.Checked = True
                 Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eOutlook
                     optExtOutlook.Checked = True
@@ -146,9 +146,9 @@ Public Class frmAdminEmailSettings
             txtAuthPassword.Text = .UserPassword
 
             Select Case .ExternalUserEmailLogin
-                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.AdminLoginInfo
+                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eAdminLoginInfo
                     optExtUserEmailUseAdminLoginInfo.Checked = True
-                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.UserLoginInfo
+                Case ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eUserLoginInfo
                     optExtUserEmailUseUserLoginInfo.Checked = True
             End Select
 
@@ -167,15 +167,15 @@ Public Class frmAdminEmailSettings
         With objEmailSettings
 
             If optSysSRserver.Checked = True Then
-                .SystemNotifications = ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eSRServer
+                .SystemNotifications = ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eTalneVio
             ElseIf optSysCompanyServer.Checked = True Then
-                .SystemNotifications = ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eCompanyServer
+                .SystemNotifications = ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eMyCompany
             End If
 
             If optExtSRServer.Checked = True Then
-                .ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eSRServer
+                .ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eTalneVio
             ElseIf optExtCompanyServer.Checked = True Then
-                .ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompanyServer
+                .ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompany
             ElseIf optExtOutlook.Checked = True Then
                 .ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eOutlook
             End If
@@ -197,9 +197,9 @@ Public Class frmAdminEmailSettings
             .UserPassword = txtAuthPassword.Text
 
             If optExtUserEmailUseAdminLoginInfo.Checked = True Then
-                .ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.AdminLoginInfo
+                .ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eAdminLoginInfo
             ElseIf optExtUserEmailUseUserLoginInfo.Checked = True Then
-                .ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.UserLoginInfo
+                .ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eUserLoginInfo
             End If
 
         End With

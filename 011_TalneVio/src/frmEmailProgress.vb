@@ -84,7 +84,7 @@ Public Class frmEmailProgress
                     strMessage = CStr(objMassMail.ReplaceStringOfFieldCodes(f.txtMessage.Text & "", FenriLio.PublicVariables.CurrentUserID, f.TableUC, f.RecordUC, CLng(ToEmailContactUCs(i))))
                 End If
 
-                If ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings.ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eExternalEmailOptionsExternalOutlook Or ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings.ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eExternalEmailOptionsExternalIntranet Then
+                If ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings.ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eTalneVio Or ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings.ExternalEmails = ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompany Then
 
                     strAttachments = xAttachments
                     If Len(xPhotoAttachments) > 0 Then

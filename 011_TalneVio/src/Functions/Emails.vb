@@ -53,7 +53,7 @@ Public Class Emails
         ' Only the two listed settings send anything. Any other value leaves mReply as Nothing and
         ' no email goes out.
         Select Case AdminEmailSettings.SystemNotifications
-            Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.UseUserEmail
+            Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eMyCompany
                 If AdminEmailSettings.RequiresAuthentication Then
                     ' IIf evaluates both branches, which is harmless here because all of them are
                     ' plain values. From and reply-to fall back to DefaultEmailAddress, and the
@@ -66,7 +66,7 @@ Public Class Emails
                 End If
             ' The central server route uses fixed server details and a fixed sender name, so
             ' Fromname and the admin server settings are ignored.
-            Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.UseSimpleCentralServer
+            Case ZallaLix.clsAdmin.clsEmailSettings.eSysNotificationOptions.eTalneVio
                 'Send email
                 mReply = mSend.SendEmail(message, addresses, subject, IIf(FromAddress <> "", FromAddress, "notification@vendor.example"), "TalneVio Notification", attachments, CC, BCC, IIf(ReplyTo <> "", ReplyTo, "notification@vendor.example"), "mail.vendor.example", 25, "notification@vendor.example", "SMTP_PASSWORD_PLACEHOLDER", False, trydnslookupiffail)
         End Select
@@ -180,7 +180,7 @@ Public Class Emails
 
         Dim mSend As EllaVik.EllaVik
         Select Case AdminEmailSettings.ExternalEmails
-            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.UseUserEmail
+            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eCompany
                 'Send email
                 mSend = New EllaVik.EllaVik
                 If AdminEmailSettings.RequiresAuthentication Then
@@ -189,23 +189,23 @@ Public Class Emails
                     ' user. With UserEmailLogin, it is sent from EMail1 using the user's own
                     ' login. Any other login option with authentication on sends nothing and
                     ' returns Nothing.
-                    If AdminEmailSettings.ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.SimpleDefaultEmail Then
+                    If AdminEmailSettings.ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eAdminLoginInfo Then
                         mReply = mSend.SendEmail(message, addresses, subject, AdminEmailSettings.DefaultEmailAddress, UserContactInfo.FirstName & " " & UserContactInfo.LastName, mAttachments, CC, BCC, UserContactInfo.EMail1, AdminEmailSettings.EmailServerHostName, AdminEmailSettings.ServerPortNumber, AdminEmailSettings.UserName, AdminEmailSettings.UserPassword, False, trydnslookupiffail)
 
-                    ElseIf AdminEmailSettings.ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.UserEmailLogin Then
+                    ElseIf AdminEmailSettings.ExternalUserEmailLogin = ZallaLix.clsAdmin.clsEmailSettings.eExternalUserEmailLogin.eUserLoginInfo Then
                         mReply = mSend.SendEmail(message, addresses, subject, UserContactInfo.EMail1, UserContactInfo.FirstName & " " & UserContactInfo.LastName, mAttachments, CC, BCC, UserContactInfo.EMail1, AdminEmailSettings.EmailServerHostName, AdminEmailSettings.ServerPortNumber, User.EmailUserName, User.EmailPassword, False, trydnslookupiffail)
                     End If
                 Else
                     mReply = mSend.SendEmail(message, addresses, subject, UserContactInfo.EMail1, UserContactInfo.FirstName & " " & UserContactInfo.LastName, mAttachments, CC, BCC, UserContactInfo.EMail1, AdminEmailSettings.EmailServerHostName, AdminEmailSettings.ServerPortNumber, "", "", False, trydnslookupiffail)
                 End If
 
-            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.UseSimpleCentralServer
+            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eTalneVio
                 'Send email
                 mSend = New EllaVik.EllaVik
                 ' The central server sends from its own address, but reply-to still points at the
                 ' user's EMail1.
                 mReply = mSend.SendEmail(message, addresses, subject, "notification@vendor.example", UserContactInfo.FirstName & " " & UserContactInfo.LastName, mAttachments, CC, BCC, UserContactInfo.EMail1, "mail.vendor.example", 25, "notification@vendor.example", "SMTP_PASSWORD_PLACEHOLDER", False, trydnslookupiffail)
-            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.UseOutlookEmail
+            Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eOutlook
                 ' This route gets the caller's attachments argument unchanged. mAttachments and
                 ' reportpath are not passed, and SendOutlookEmail sends without showing the draft.
                 mReply = SendOutlookEmail(message, addresses, subject, attachments, CC, BCC)
