@@ -44,7 +44,9 @@ namespace Janus.Windows.Common
         ForeColor,
         ForeColorAlphaMode,
         // The feature Schedule's format style (001) answers for in its Supports.
-        BackColorAlpha
+        BackColorAlpha,
+        // The feature TimeLine's format style (009) answers for in its Supports.
+        Visual
 	}
 
 	/// <summary>
