@@ -189,7 +189,7 @@ namespace SqlServerStub
             if (e is SqliteException)
             {
                 string m = se.Message;
-                se.Number = m.StartsWith("Invalid object name") ? 208 : m.StartsWith("Invalid column name") ? 207 : m.StartsWith("Violation of") ? 2627 : m.StartsWith("Cannot insert the value NULL") ? 515 : 50000;
+                se.Number = m.StartsWith("Invalid object name") ? 208 : m.StartsWith("Invalid column name") ? 207 : m.StartsWith("Violation of") ? 2627 : m.StartsWith("Cannot insert the value NULL") ? 515 : m.EndsWith(" already exists") ? 2714 : 50000;
             }
             error = se.Number; errorMessage = se.Message;
             fmtOnly = browse = false; // the client's SET FMTONLY OFF after the failing statement would not run
