@@ -233,7 +233,7 @@ namespace SqlServerStub
                     string fb = BaseType(fromType);
                     if ((fb == "datetime" || fb == "smalldatetime" || (style != null && v is string && DateLiteral((string)v) != null && ((string)v).Length == DateFormat.Length)))
                         s = DateStyle(ToDate(v), style == null ? 0 : (int)ToLong(style));
-                    else if (fb == "money" || fb == "smallmoney") s = ToDouble(v).ToString("0.00", Inv);
+                    else if (fb == "money" || fb == "smallmoney") s = ToDouble(v).ToString(style == null ? "0.00" : ToLong(style) == 1 ? "#,##0.00" : ToLong(style) == 2 ? "0.0000" : "0.00", Inv);
                     else s = ToText(v);
                     int n = Size(type, b == "text" || b == "ntext" ? -1 : 30);
                     if (n > 0 && s.Length > n) s = s.Substring(0, n);
@@ -284,8 +284,11 @@ namespace SqlServerStub
             f("tsql_patindex", a =>
             {
                 if (A(a, 0) == null || A(a, 1) == null) return null;
-                var m = LikeRegex(ToText(a[0]), null, false).Match(ToText(a[1]));
-                return m.Success ? (long)(m.Index + 1) : 0L;
+                // the position where what follows the pattern's leading % matches through to the end
+                string p = ToText(a[0]), s = ToText(a[1]); int lead = p.Length - p.TrimStart('%').Length;
+                var r = LikeRegex(p.Substring(lead), null, true);
+                for (int i = 0; i <= (lead > 0 ? s.Length : 0); i++) if (r.IsMatch(s.Substring(i))) return (long)(i + 1);
+                return 0L;
             });
             f("tsql_like", a => A(a, 0) == null || A(a, 1) == null ? null : (object)(LikeRegex(ToText(a[1]), ToText(A(a, 2)), true).IsMatch(ToText(a[0])) ? 1L : 0L));
             f("tsql_replace", a => A(a, 0) == null || A(a, 1) == null || A(a, 2) == null ? null : ToText(a[1]) == "" ? ToText(a[0]) : Regex.Replace(ToText(a[0]), Regex.Escape(ToText(a[1])), ToText(a[2]).Replace("$", "$$"), RegexOptions.IgnoreCase));
