@@ -223,7 +223,7 @@ Public Class CashOnCashCalculatorView
     ''' when the form is loaded.
     ''' </summary>
     Private Sub FillPropertyFinancialObject()
-        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.CashOnCash
+        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eCashOnCash
 
 
         propfin.PropertyFinancialsAmort = txtAmortization.Value
@@ -281,7 +281,7 @@ Public Class CashOnCashCalculatorView
         Dim blPropertyFinancial As New SRBusinessLogic.SRBLPropertyFinancial
         ' Replaces the propfin created at construction with the record for this calculator type
         ' and the current user.
-        propfin = blPropertyFinancial.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.CashOnCash, FenriLio.PublicVariables.CurrentUserID)
+        propfin = blPropertyFinancial.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eCashOnCash, FenriLio.PublicVariables.CurrentUserID)
         FillPropertyFinancialForm()
         blPropertyFinancial = Nothing
 

@@ -461,13 +461,13 @@ Partial Public Class ContactDataControl
 
     Private Sub ContactDataControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' These formats are applied when each box loses focus.
-        Me.txtFullName.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.Proper
-        Me.cmbCompany.fmt = SRUIComboBox.eLostFocusFormat.Proper
-        Me.txtTitle.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.Proper
-        Me.txtCity.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.Proper
-        Me.txtState.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.UpperCase
-        Me.txtCompanyEntityName.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.Proper
-        Me.txtCompanyEntityCode.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.UpperCase
+        Me.txtFullName.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.ePropercase
+        Me.cmbCompany.fmt = SRUIComboBox.eLostFocusFormat.ePropercase
+        Me.txtTitle.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.ePropercase
+        Me.txtCity.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.ePropercase
+        Me.txtState.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eUcase
+        Me.txtCompanyEntityName.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.ePropercase
+        Me.txtCompanyEntityCode.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eUcase
     End Sub
 
 #End Region

@@ -24,10 +24,10 @@ Partial Public Class DocumentTemplateSetupControl
         SetupScreenList(cmbTable)
         RefreshCategoryList()
         RefreshSystemTypeList()
-        txtBaseFileNameToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.DefaultUnknownStatus
-        txtDescription.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.DefaultUnknownStatus
-        txtDescriptionToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.DefaultUnknownStatus
-        txtDirectoryToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.DefaultUnknownStatus
+        txtBaseFileNameToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        txtDescription.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        txtDescriptionToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        txtDirectoryToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
     End Sub
 
     Private Sub RefreshCategoryList()

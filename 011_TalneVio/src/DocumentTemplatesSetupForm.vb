@@ -63,10 +63,10 @@ Public Class DocumentTemplatesSetupForm
         RefreshSystemTypeList()
 
         'make description and file name text boxes only accept valid characters
-        Me.txtBaseFileNameToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.FileNameField
-        Me.txtDescription.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.FileNameField
-        Me.txtDescriptionToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.FileNameField
-        Me.txtDirectoryToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.FileNameField
+        Me.txtBaseFileNameToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        Me.txtDescription.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        Me.txtDescriptionToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
+        Me.txtDirectoryToSave.fmt = SRCustomControls.SRTextBox.eLostFocusFormat.eNone
     End Sub
 
     Private Sub RefreshCategoryList()

@@ -310,7 +310,7 @@ Public Class ErrorHandling
         ''' </summary>
         Private Function CompileErrorMessage(Optional ByVal ShowPhoneNumber As Boolean = False) As String
             Dim m As String
-            Dim c As New ComputerUserInfo()
+            Dim c As New FenriLio.InfoClasses.ComputerUserInfo()
             If DebugMode Then MsgBox("In GlobalErrorHandling:CompileErrorMessage - after create of info but before compile message ")
             m = "User Name:             " & m_UserName & vbCrLf & _
                   "Company Name:          " & CurrentUserCompanyInfo.CompanyName & IIf(CurrentUserCompanyInfo.CompanyInitials & "" = "", "", " (" & CurrentUserCompanyInfo.CompanyInitials & ")") & vbCrLf & _

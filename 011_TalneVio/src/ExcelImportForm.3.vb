@@ -111,34 +111,34 @@ Partial Public Class ExcelImportForm
         ' default value is always used.
         If Me.gbPropertyTypeOptions.Enabled Then
             If Me.optPropertyTypeBlanksUseDefault.Checked Then
-                Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eUseDefaultValue
+                Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eUseDefault
             ElseIf Me.optPropertyTypeBlanksDoNotImport.Checked Then
-                Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eDoNotImportRecord
+                Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eDoNotImport
             End If
         Else
-            Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eUseDefaultValue
+            Return SRBusinessLogic.SRBLExcel.ePropertyTypeBlankSetting.eUseDefault
         End If
     End Function
 
     Private Function GetPropertyTypeUnmatchedSetting() As SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting
         If Me.gbPropertyTypeOptions.Enabled Then
             If Me.optPropertyTypeUnmatchedUseDefault.Checked Then
-                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eUseDefaultValue
+                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eUseDefault
             ElseIf Me.optPropertyTypeUnmatchedDoNotImport.Checked Then
-                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eDoNotImportRecord
+                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eDoNotImport
             ElseIf Me.optPropertyTypeUnmatchedQuickAdd.Checked Then
-                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eQuickAdd
+                Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eImportWithQuickAdd
             End If
         Else
-            Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eUseDefaultValue
+            Return SRBusinessLogic.SRBLExcel.ePropertyTypeUnmatchedSetting.eUseDefault
         End If
     End Function
 
     Private Function GetUnmappedFieldsSetting() As SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting
         If Me.optUnmappedImportToNotes.Checked Then
-            Return SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting.eImportAsNote
+            Return SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting.eImportToNotes
         ElseIf Me.optUnmappedImportAsCustomFields.Checked Then
-            Return SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting.eImportAsCustomField
+            Return SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting.eImportAsCustomFields
         ElseIf Me.optUnmappedDoNotImport.Checked Then
             Return SRBusinessLogic.SRBLExcel.eUnmappedFieldsSetting.eDoNotImport
         End If
@@ -204,9 +204,9 @@ Partial Public Class ExcelImportForm
 
     Private Function GetCompletionStatusText(ByVal i As Integer) As String
         Select Case i
-            Case SRBusinessLogic.SRBLImportBatch.eCompletionStatus.eComplete
+            Case SRBusinessLogic.SRBLExcel.eBatchImportStatus.eImportComplete
                 Return "Complete"
-            Case SRBusinessLogic.SRBLImportBatch.eCompletionStatus.eIncomplete
+            Case SRBusinessLogic.SRBLExcel.eBatchImportStatus.eImportIncomplete
                 Return "Incomplete"
         End Select
     End Function

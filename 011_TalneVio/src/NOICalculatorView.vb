@@ -229,7 +229,7 @@ Public Class NOICalculatorView
 
     Private Sub FillPropertyFinancialObject()
 
-        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.NOICalculator
+        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eNOI
         propfin.PropertyFinancialsRentalIncome = txtRentalIncome.Value
         propfin.PropertyFinancialsOtherIncome = txtOtherIncome.Value
         propfin.PropertyFinancialsVacancyPercent = txtVacancyPercent.Value
@@ -308,7 +308,7 @@ Public Class NOICalculatorView
     Private Function LoadPropertyFinancial() As Boolean
         Dim blPropfin As New SRBusinessLogic.SRBLPropertyFinancial
         ' One record is kept per user for each calculator type.
-        propfin = blPropfin.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.NOICalculator, FenriLio.PublicVariables.CurrentUserID)
+        propfin = blPropfin.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eNOI, FenriLio.PublicVariables.CurrentUserID)
         FillPropertyFinancialForm()
         blPropfin = Nothing
         Return True

@@ -241,7 +241,7 @@ Public Class ValueLoanCalculatorView
     'This region is flawed. It should NOT grab items directly from the control but from a property financial object.
     Private Sub FillPropertyFinancialObject()
 
-        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.ValueLoan
+        propfin.PropertyFinancialsCalculatorType = ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eValueLoan
         propfin.PropertyFinancialsNOIBeforeRR = Me.txtNOIBeforeRR.Value
 
         If (Me.optPrice.Checked) Then
@@ -337,7 +337,7 @@ Public Class ValueLoanCalculatorView
     Private Function LoadPropertyFinancial() As Boolean
         Dim bl As New SRBusinessLogic.SRBLPropertyFinancial
 
-        propfin = bl.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.ValueLoan, FenriLio.PublicVariables.CurrentUserID)
+        propfin = bl.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eValueLoan, FenriLio.PublicVariables.CurrentUserID)
         FillPropertyFinancialForm()
         bl = Nothing
         Return True
