@@ -64,7 +64,7 @@ namespace Janus.Windows.TimeLine
         private void ResetState()
         {
             if (this.scrollableControl != null)
-                this.scrollableControl.OnScrollBarStyleChanged();
+                this.scrollableControl.InvalidateAreasStyle(ThemedArea.ScrollBars);
         }
 
         string Common.Layouts.IJanusXmlLayoutsSupport.Identifier
@@ -1389,7 +1389,7 @@ namespace Janus.Windows.TimeLine
         {
             // With no owner, this always counts as themed. Otherwise both conditions must hold:
             // the owner must include ScrollBars in ThemedAreas, and a theme must be active.
-            get { return scrollableControl == null || ((scrollableControl.ThemedAreas & ThemedArea.ScrollBars) == ThemedArea.ScrollBars && Janus.Windows.TimeLine.ThemeHelper.IsThemeActive(false)); }
+            get { return scrollableControl == null || ((scrollableControl.ThemedAreas & ThemedArea.ScrollBars) == ThemedArea.ScrollBars && ThemeRenderer.IsThemed(false)); }
         }
     }
 }

@@ -322,7 +322,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void SetPixels()
 		{
-			if ((m_ThemedArea & ThemedArea.Border) != ThemedArea.None && VisualStyleSupport.IsThemeActive(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003) && m_BorderStyle != BorderStyle.None)
+			if ((m_ThemedArea & ThemedArea.Border) != ThemedArea.None && ThemeRenderer.IsThemed(this.VisualStyle == Janus.Windows.TimeLine.VisualStyle.Office2003) && m_BorderStyle != BorderStyle.None)
 			{
 				// A ControlBorderStyle of 0 means "follow VisualStyle", so Office2003 applies
 				// either when set explicitly or when inherited.

@@ -1238,13 +1238,13 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( timescaleTiers != value )
 				{
-					// a(value) decides which tier counts are accepted. A rejected value throws
-					// ArgumentException and timescaleTiers keeps its value. P() runs only after timescaleTiers is
+					// ValidateTimescales(value) decides which tier counts are accepted. A rejected value throws
+					// ArgumentException and timescaleTiers keeps its value. InvalidateLayout() runs only after timescaleTiers is
 					// updated.
-					if ( a( value ) )
+					if ( ValidateTimescales( value ) )
 					{
 						timescaleTiers = value;
-						P(); 
+						InvalidateLayout();
 					}
 					else
 					{

@@ -372,7 +372,7 @@ namespace Janus.Windows.TimeLine
 			{
 				int currentPosition = (int)columnWidth;
 
-				int top = r.Top + ColumnsLabelBarHeight + 1;
+				int top = r.Top + Margin + 1;
 				int bottom = r.Bottom;
 
 				// intervalWidth must be positive or this loop never ends.
@@ -387,7 +387,7 @@ namespace Janus.Windows.TimeLine
 			if (GridLines == GridLines.Horizontal || GridLines == GridLines.Both)
 			{
 				int left = r.Left;
-				int currentPosition = ColumnsLabelBarHeight + 1 + r.Top;
+				int currentPosition = Margin + 1 + r.Top;
 				int right = r.Right;
 
 				// Uses the same RowHeight - 1 step as the row layout so lines fall on row borders.
@@ -414,7 +414,7 @@ namespace Janus.Windows.TimeLine
 			{
 				return;
 			}
-			int rowTop = ColumnsLabelBarHeight + this.ClientRectangle.Top + 1;
+			int rowTop = Margin + this.ClientRectangle.Top + 1;
 			int startingY = rowTop;
 			RowInfo previousRow = null;
 			bool groupRowIsThemed = IsThemed(ThemedArea.GroupRows);
@@ -604,7 +604,7 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle mergedBackColor = rd;
 					mergedBackColor.Width = r.Width;
-					Brush b1 = dragHelper.GetBrush(mergedBackColor, vsGroupRow);
+					Brush b1 = dragHelper.GetHeaderBackGroundBrush(mergedBackColor, vsGroupRow);
 					g.FillRectangle(b1, rd);
 				}
 				// Inner separators are drawn at each level boundary except 0 and the last.
@@ -721,12 +721,12 @@ namespace Janus.Windows.TimeLine
 					{
 						gradientColor = formatStyle.BackColorGradient;
 					}
-					HeaderButtonPainter.Draw(g, innerLocation, false, false, appearance,
+					this.ScrollBarStyle.DrawButton(g, innerLocation, false, false, appearance,
 						gradientColor, bButton);
 				}
 				else
 				{
-					dragHelper.DrawRowHeader(g, innerLocation, null, "", showPushed, false, null, false, null, visualStyle);
+					dragHelper.DrawTextInTheRectangle(g, innerLocation, null, "", showPushed, false, null, false, null, visualStyle);
 				}
 			}
 
@@ -763,11 +763,11 @@ namespace Janus.Windows.TimeLine
 					{
 						if (expanded == true)
 						{
-							image = this.GetExpandedImage(dragHelper.Office2003BackgroundColor, dragHelper.Office2003ButtonBorderColor, dragHelper.Office2003ButtonGradientColor, isRowHeaderRow);
+							image = this.GetExpandedImage(dragHelper.brightColor, dragHelper.tabColor6, dragHelper.tabColor4, isRowHeaderRow);
 						}
 						else
 						{
-							image = this.GetCollapsedImage(dragHelper.Office2003BackgroundColor, dragHelper.Office2003ButtonBorderColor, dragHelper.Office2003ButtonGradientColor, isRowHeaderRow);
+							image = this.GetCollapsedImage(dragHelper.brightColor, dragHelper.tabColor6, dragHelper.tabColor4, isRowHeaderRow);
 						}
 					}
 					else
@@ -977,9 +977,9 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					if (GetDataManager() != null)
+					if (itemsImageField != null)
 					{
-						Image i = GetDataManager().GetImage(currentItem);
+						Image i = itemsImageField.GetImage(currentItem);
 						if (i != null)
 						{
 							return i;
@@ -1020,9 +1020,9 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 
-				if (GetDataManager() != null)
+				if (itemsImageField != null)
 				{
-					int tempWidth = GetDataManager().GetImageWidth(currentItem);
+					int tempWidth = itemsImageField.GetImageWidth(currentItem);
 					if (tempWidth != 0)
 					{
 						return tempWidth;
@@ -1243,7 +1243,7 @@ namespace Janus.Windows.TimeLine
 
 			if (rowHeaderIsThemed == true && currentRow.IsSelected == false)
 			{
-				dragHelper.DrawRowHeader(g, mergedBounds, null, "", false, false, null, false, null, visualStyle);
+				dragHelper.DrawTextInTheRectangle(g, mergedBounds, null, "", false, false, null, false, null, visualStyle);
 				if (visualStyle == VisualStyle.Office2003)
 				{
 					// Draws light edges one pixel inside the top and left. The bounds are restored
@@ -1277,7 +1277,7 @@ namespace Janus.Windows.TimeLine
 				{
 					gradientColor = defaultRowHeaderStyle.BackColorGradient;
 				}
-				HeaderButtonPainter.Draw(g, mergedBounds, false, false, this.appearance, gradientColor, bBackColor);
+				this.ScrollBarStyle.DrawButton(g, mergedBounds, false, false, this.appearance, gradientColor, bBackColor);
 			}
            
 			if (previousRow != null)

@@ -372,7 +372,7 @@ namespace Janus.Windows.TimeLine
 			float num = (float) rectangle.Left;
 			float num2 = 0.0f;
 			System.DateTime startTime = dateTime;
-			System.DateTime baseTime = this.a(dateTime, timescale.Interval, timescale.Count);
+			System.DateTime baseTime = this.Floor(dateTime, timescale.Interval, timescale.Count);
 			System.Drawing.Rectangle zero = System.Drawing.Rectangle.Empty;
 			System.DateTime time = baseTime;
 			string s = this.a(timescale);
@@ -616,7 +616,7 @@ namespace Janus.Windows.TimeLine
 				if (this.showWeekNumbers != value)
 				{
 					this.showWeekNumbers = value;
-					this.P();
+					this.InvalidateLayout();
 				}
 			}
 		}
@@ -719,7 +719,7 @@ namespace Janus.Windows.TimeLine
 				}
 				if (this.a(area) == VisualStyle.Office2003)
 				{
-					ab = new LinearGradientBrush(clipRectangle, this.dragHelper.m, this.dragHelper.n, 90f);
+					ab = new LinearGradientBrush(clipRectangle, this.dragHelper.tabColor4, this.dragHelper.tabColor5, 90f);
 				}
 				else
 				{
@@ -904,7 +904,7 @@ namespace Janus.Windows.TimeLine
 						throw new ArgumentOutOfRangeException("IntervalSize can only be a value between 25 and 1000.");
 					}
 					this.intervalSize = value;
-					this.a((Graphics)null);
+					this.CalculateInitialTimeLineMeasures(null);
 					this.RebuildRows();
 					this.InvalidateLayout();
 				}
@@ -1041,7 +1041,7 @@ namespace Janus.Windows.TimeLine
 			string text2 = "";
 			TimeLineInterval timeLineInterval = this.BottomTier.Interval;
 			string text3 = this.ai();
-			System.DateTime time = this.a(startDateTime, this.BottomTier.Interval, this.BottomTier.Count);
+			System.DateTime time = this.Floor(startDateTime, this.BottomTier.Interval, this.BottomTier.Count);
 			while (num1 < rectangle.Right)
 			{
 				// A bare "d" format shows only the first letter of the abbreviated day name.

@@ -53,7 +53,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void DrawBackground(Graphics g, Rectangle clipRectangle, DateTime compareBound, int itemRenderWidth, int startX)
 		{
-			DateTime dateTime1 = a(compareBound, BottomTier.Interval, BottomTier.Count);
+			DateTime dateTime1 = Floor(compareBound, BottomTier.Interval, BottomTier.Count);
 			DateTime dateTime2 = dateTime1;
 
 			// added the offset for the first item
@@ -77,7 +77,7 @@ namespace Janus.Windows.TimeLine
 				}
 
 				DateRange range = new DateRange(dateTime1, dateTime2);
-				TimeLineHourRangeCollection workHours = WorkingHourSchema.a(range);
+				TimeLineHourRangeCollection workHours = WorkingHourSchema.GetCollectionForDateRange(range);
 
 				TimeLineFormatStyle style = new TimeLineFormatStyle(WorkingTimeFormatStyle);
 				TimeLineFormatStyle backgroundStyle = new TimeLineFormatStyle(BackgroundFormatStyle);
@@ -91,11 +91,11 @@ namespace Janus.Windows.TimeLine
 					// in working time gets the working style.
 					if (workHours[workHours.Count - 1].IsWorkingTime)
 					{
-						currentStyle = workHours.a(style);
+						currentStyle = workHours.AddFormatStyleRange(style);
 					}
 					else
 					{
-						currentStyle = workHours.a(backgroundStyle);
+						currentStyle = workHours.AddFormatStyleRange(backgroundStyle);
 					}
 
 					Brush b = currentStyle.GetBackColorBrush(rect);
@@ -157,7 +157,7 @@ namespace Janus.Windows.TimeLine
 
 			if (WatermarkImage != null)
 			{
-				watermarkImage.a(g, clipRectangle);
+				watermarkImage.DrawImage(g, clipRectangle);
 			}
 		}
 

@@ -97,7 +97,7 @@ namespace Janus.Windows.TimeLine
 				}
 				// The last date is the date under the right edge of the client area, not a stored
 				// value.
-				return GetDateAtPosition(ClientRectangle.Right);}
+				return e(ClientRectangle.Right);}
 		}
 		private void OnLastDateChanged(DateTime value)
 		{
@@ -183,12 +183,12 @@ namespace Janus.Windows.TimeLine
 			formatConditions = new TimeLineFormatConditionCollection(this);
 			storedFilters = new TimeLineStoredFilterCollection(this);
 			layouts = new TimeLineLayoutCollection(this);
-			// Default tiers: month on top at 16 points, then week, then day at the bottom with a
-			// stripline.
+			// Default tiers: month on top at 16 points, then week, then day at the bottom, its
+			// measures computed on the first paint.
 			topTier = new Timescale(this, new Font("Verdana", (float)16), TimeLineInterval.Month);
 			middleTier = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Week);
 			bottomTier  = new Timescale(this, new Font("Verdana", (float)8), TimeLineInterval.Day);
-			bottomTier.EnableStripline(true);
+			bottomTier.NewSchedule = true;
 			groups = new TimeLineGroupCollection(this);
 			workingHoursSchema = new WorkingHoursSchema(this);
             fields = new TimeLineFieldCollection(this);
@@ -396,7 +396,7 @@ namespace Janus.Windows.TimeLine
 					// was if none does.
 					foreach (TimeLineStoredFilter storedFilter in storedFilters)
 					{
-						if (storedFilter.IsCurrentFilter())
+						if (storedFilter.IsDefault)
 						{
 							filterCondition = storedFilter;
 							break;
@@ -476,7 +476,7 @@ namespace Janus.Windows.TimeLine
 		private void SaveFilterCondition(JanusLayoutWriter writer)
 		{
 			// Only a standalone filter condition is written. A stored filter used as the current
-			// filter is restored on load through IsCurrentFilter instead.
+			// filter is restored on load through IsDefault instead.
 			if (filterCondition != null && filterCondition is TimeLineFilterCondition)
 				writer.AddValue("FilterCondition", filterCondition);
 

@@ -112,9 +112,9 @@ namespace Janus.Windows.TimeLine
             if (propertyValue != null)
                 propertyValue.DeserializeObject(this.topTier);
 
-            // P is called only after all three timescales have been replaced, and before the
+            // InvalidateLayout is called only after all three timescales have been replaced, and before the
             // remaining values are read.
-            this.P();
+            this.InvalidateLayout();
             this.dayStart =
                 (TimeSpan)
                 JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᓀᓘᓛᓔᒼᓝᓊᓛᓝᒽᓒᓖᓎ"), typeof(TimeSpan),
@@ -202,11 +202,11 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒽᓒᓖᓎᓜᓌᓊᓕᓎᒽᓒᓎᓛᓜ"), this.timescaleTiers);
             // A timescale is written only when its ary returns true. Otherwise loading rebuilds it
             // from the constructor defaults.
-            if (this.bottomTier.ary() != false)
+            if (this.bottomTier.ShouldSerialize() != false)
                 writer.AddValue(global::b.a("ᒫᓘᓝᓝᓘᓖᒽᓒᓎᓛ"), this.bottomTier);
-            if (this.middleTier.ary() != false)
+            if (this.middleTier.ShouldSerialize() != false)
                 writer.AddValue(global::b.a("ᒶᓒᓍᓍᓕᓎᒽᓒᓎᓛ"), this.middleTier);
-            if (this.topTier.ary() != false)
+            if (this.topTier.ShouldSerialize() != false)
                 writer.AddValue(global::b.a("ᒽᓘᓙᒽᓒᓎᓛ"), this.topTier);
             // 5000 must match the default used when loading.
             if (this.toolTipDelay != 5000)
@@ -273,7 +273,7 @@ namespace Janus.Windows.TimeLine
             if (this.rowHeadersFormatStyle.ShouldSerialize() != false)
                 writer.AddValue(global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.rowHeadersFormatStyle);
             if (this.ShouldSerializeScrollBarStyle() != false)
-                writer.AddValue(global::b.a("ᒼᓌᓛᓘᓕᓕᒫᓊᓛᒼᓝᓢᓕᓎ"), this.hs);
+                writer.AddValue(global::b.a("ᒼᓌᓛᓘᓕᓕᒫᓊᓛᒼᓝᓢᓕᓎ"), this.ScrollBarStyle);
             if (this.ShouldSerializeSelectedFormatStyle() != false)
                 writer.AddValue(global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.selectedFormatStyle);
             if (this.ShouldSerializeSelectedInactiveFormatStyle() != false)
@@ -332,14 +332,58 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒯᓘᓗᓝ"), this.Font);
             if (this.VisualStyle != Janus.Windows.TimeLine.VisualStyle.Standard)
                 writer.AddValue(global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎ"), this.VisualStyle);
-            // Returns early when VisualStyleAreas.a() is false. Nothing should be added after the
+            // Returns early when VisualStyleAreas.Override() is false. Nothing should be added after the
             // final write, or it would be skipped in that case.
-            if (!VisualStyleAreas.a())
+            if (!VisualStyleAreas.Override())
                 return;
 
             writer.AddValue(global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎᒪᓛᓎᓊᓜ"), VisualStyleAreas);
         }
 
+
+        /// <summary>
+        /// Reads back what SaveAppearanceLayout writes, under the same names; an entry that is
+        /// missing gives the default that SaveAppearanceLayout leaves out.
+        /// </summary>
+        private void LoadAppearanceProperties(JanusLayoutReader reader)
+        {
+            this.BackColor = (Color) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
+            this.blendColor = (Color) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
+            LoadFormatStyle(reader, global::b.a("ᒰᓛᓘᓞᓙᒻᓘᓠᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.groupRowFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒲᓝᓎᓖᓜᒫᓊᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.itemsBarFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.itemFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒵᓘᓠᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.lowerScaleTierFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒾᓙᓙᓎᓛᒼᓌᓊᓕᓎᒽᓒᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.upperScaleTiersFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᓀᓘᓛᓔᓒᓗᓐᒽᓒᓖᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.workingTimeFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.timeLineFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒻᓘᓠᒱᓎᓊᓍᓎᓛᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.rowHeadersFormatStyle);
+            reader.DeserializeObject(global::b.a("ᒼᓌᓛᓘᓕᓕᒫᓊᓛᒼᓝᓢᓕᓎ"), this.ScrollBarStyle);
+            LoadFormatStyle(reader, global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.selectedFormatStyle);
+            LoadFormatStyle(reader, global::b.a("ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.selectedInactiveFormatStyle);
+            this.BackgroundImage = (Image) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎ"), typeof(Image), null);
+            this.backgroundImageDrawMode = (BackgroundImageDrawMode) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), typeof(BackgroundImageDrawMode), Janus.Windows.TimeLine.BackgroundImageDrawMode.Stretch);
+            this.BorderStyle = (BorderStyle) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒫᓘᓛᓍᓎᓛᒼᓝᓢᓕᓎ"), typeof(BorderStyle), Janus.Windows.TimeLine.BorderStyle.SunkenLight3D);
+            this.alphaLevel = (int) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊ"), typeof(int), 255);
+            this.alphaMode = (AlphaMode) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), typeof(AlphaMode), AlphaMode.Opaque);
+            this.backColorAlphaMode = (AlphaMode) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓊᓌᓔᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), typeof(AlphaMode), AlphaMode.Empty);
+            this.blend = (float) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒫᓕᓎᓗᓍ"), typeof(float), 0f);
+            this.foreColorAlphaMode = (AlphaMode) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒯᓘᓛᓎᒬᓘᓕᓘᓛᒪᓕᓙᓑᓊᒶᓘᓍᓎ"), typeof(AlphaMode), AlphaMode.Empty);
+            this.itemImageIndex = (int) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒭᓎᓏᓊᓞᓕᓝᒲᓝᓎᓖᓜᒲᓖᓊᓐᓎᒲᓗᓍᓎᓡ"), typeof(int), -1);
+            this.groupIndent = (int) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒰᓛᓘᓞᓙᒲᓗᓍᓎᓗᓝ"), typeof(int), 20);
+            this.appearance = (Appearance) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒱᓎᓊᓍᓎᓛᒪᓙᓙᓎᓊᓛᓊᓗᓌᓎ"), typeof(Appearance), Appearance.Light3D);
+            this.itemsLineStyle = (ItemsLineStyle) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒲᓝᓎᓖᓜᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), typeof(ItemsLineStyle), Janus.Windows.TimeLine.ItemsLineStyle.None);
+            this.gridLineStyle = (GridLineStyle) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᒼᓝᓢᓕᓎ"), typeof(GridLineStyle), Janus.Windows.TimeLine.GridLineStyle.SmallDots);
+            this.gridLines = (GridLines) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒰᓛᓒᓍᒵᓒᓗᓎᓜ"), typeof(GridLines), Janus.Windows.TimeLine.GridLines.None);
+            this.FlatBorderColor = (Color) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓕᓊᓝᒫᓘᓛᓍᓎᓛᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.ControlDark);
+            this.maximumLabelLength = (int) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒶᓊᓡᓒᓖᓞᓖᒵᓊᓋᓎᓕᓀᓒᓍᓝᓑ"), typeof(int), -1);
+            this.showItemsDurationBar = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒼᓑᓘᓠᒲᓝᓎᓖᓜᒭᓞᓛᓊᓝᓒᓘᓗᒫᓊᓛ"), typeof(bool), true);
+            this.showLabel = (bool) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒼᓑᓘᓠᒵᓊᓋᓎᓕ"), typeof(bool), true);
+            this.ThemedAreas = (ThemedArea) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"), typeof(ThemedArea), Janus.Windows.TimeLine.ThemedArea.All);
+            reader.DeserializeObject(global::b.a("ᓀᓊᓝᓎᓛᓖᓊᓛᓔᒲᓖᓊᓐᓎ"), this.watermarkImage);
+            this.Font = (Font) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓘᓗᓝ"), typeof(Font), Control.DefaultFont);
+            this.VisualStyle = (VisualStyle) JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎ"), typeof(VisualStyle), Janus.Windows.TimeLine.VisualStyle.Standard);
+            reader.DeserializeObject(global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎᒪᓛᓎᓊᓜ"), VisualStyleAreas);
+        }
 
         /// <summary>
         /// Reloads one format style from the entry named by key.

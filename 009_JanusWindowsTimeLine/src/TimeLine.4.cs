@@ -194,7 +194,7 @@ namespace Janus.Windows.TimeLine
             if (tempLayout == null || tempLayout.LayoutString == string.Empty)
             {
                 LoadLayoutProperties(new JanusLayoutReader(), PersistenceMode.None);
-                this.SetDataSource(null, new BindingMemberInfo(string.Empty), true);
+                this.SetDataBinding(null, new BindingMemberInfo(string.Empty), true);
             }
             else
             {
@@ -206,7 +206,7 @@ namespace Janus.Windows.TimeLine
                 }
                 // The data source and data member come from the layout being applied, not from the
                 // control's current binding.
-                this.SetDataSource(currentLayout.DataSource, new BindingMemberInfo(currentLayout.DataMember), true);
+                this.SetDataBinding(currentLayout.DataSource, new BindingMemberInfo(currentLayout.DataMember), true);
                 if (!inInit)
                     OnLayoutLoad(EventArgs.Empty);
             }
@@ -241,7 +241,7 @@ namespace Janus.Windows.TimeLine
             if (data != null)
             {
                 this.LoadLayoutProperties(data.GetLayoutReader(), tempLayout.GetPersistenceMode());
-                this.SetDataSource(dataSource, dataMember, true);
+                this.SetDataBinding(dataSource, dataMember, true);
             }
         }
 

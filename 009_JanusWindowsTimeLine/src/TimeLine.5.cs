@@ -19,7 +19,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void SetDataBinding(object dataSource, BindingMemberInfo dataMember, bool force)
         {
-            b(dataSource == null);
+            CleanDataSource(dataSource == null);
             // While inInit is set, the pair is only stored. A later call, such as the one from
             // OnBindingContextChanged, passes this.dataSource and this.dataMember back in to bind them.
             if (inInit)
@@ -34,7 +34,7 @@ namespace Janus.Windows.TimeLine
             {
                 force = true;
             }
-            if (!u())
+            if (!changingDataSource)
             {
                 bool dataSourceChanged = this.dataSource != dataSource;
                 bool dataMemberChanged = !this.dataMember.Equals(dataMember);
@@ -82,15 +82,15 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                // If bindingDataSource is still null after v(), nothing is bound in this branch.
-                if (bindingDataSource == null)
+                // If internalDataTable is still null after AddInternalDataTable(), nothing is bound in this branch.
+                if (internalDataTable == null)
                 {
                     force = true;
-                    v();
+                    AddInternalDataTable();
                 }
-                if (bindingDataSource != null && BindingContext != null && force)
+                if (internalDataTable != null && BindingContext != null && force)
                 {
-                    SetListManager((CurrencyManager)BindingContext[bindingDataSource]);
+                    SetListManager((CurrencyManager)BindingContext[internalDataTable]);
                 }
             }
         }

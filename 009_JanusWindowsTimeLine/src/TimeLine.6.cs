@@ -61,12 +61,12 @@ namespace Janus.Windows.TimeLine
         #region Private methods
         /// <summary>
         /// Rebuilds the row tree from the filtered items: one record row per item under a fresh
-        /// main row, then sorting, formatting and the flat display lists. The hot row is cleared so
+        /// main row, then sorting, formatting and the flat display lists. The top row is cleared so
         /// FormatGroupRowList chooses it again.
         /// </summary>
         private void FillData()
         {
-            this.hotRow = null;
+            this.topRow = null;
             this.groupBuilder = new RowNode(this, RowType.SourceRow, null, true);
             RowNode _parentRow = null;
             foreach (TimeLineItem item in this.items)
@@ -368,8 +368,8 @@ namespace Janus.Windows.TimeLine
                             {
                                 foreach (RowNode childRow in gr.GroupRow.ChildRows)
                                 {
-                                    childRow.JQ.DisplayedIndex = visibleRows.Count;
-                                    indexedItemRows.Add(childRow.JQ);
+                                    childRow.Record.FirstRow = visibleRows.Count;
+                                    indexedItemRows.Add(childRow.Record);
                                 }
                             }
                         }
@@ -388,36 +388,36 @@ namespace Janus.Windows.TimeLine
             {
                 foreach (RowNode childRow in groupBuilder.Children)
                 {
-                    childRow.JQ.DisplayedIndex = 0;
-                    indexedItemRows.Add(childRow.JQ);
+                    childRow.Record.FirstRow = 0;
+                    indexedItemRows.Add(childRow.Record);
                 }
             }
 
-            // The hot row defaults to the first listed row. It is pulled back to the last row when
+            // The top row defaults to the first listed row. It is pulled back to the last row when
             // the list has shrunk below its index. Both branches need at least one listed row.
-            if (this.hotRow == null)
+            if (this.topRow == null)
             {
-                this.hotRow = (RowInfo)visibleRows[0];
+                this.topRow = (RowInfo)visibleRows[0];
             }
-            else if (this.hotRow.NodeIndex > visibleRows.Count - 1)
+            else if (this.topRow.NodeIndex > visibleRows.Count - 1)
             {
-                this.hotRow = (RowInfo)visibleRows[visibleRows.Count - 1];
+                this.topRow = (RowInfo)visibleRows[visibleRows.Count - 1];
             }
 
             // Adjust Scroll
-            base.ComputeScrollRange(0, visibleRows.Count - 1, (this.ClientRectangle.Height - base.TopRectangle()) / (this.RowHeight - 1), this.hotRow.NodeIndex);
+            base.SetVerticalBar(0, visibleRows.Count - 1, (this.ClientRectangle.Height - base.Margin) / (this.RowHeight - 1), this.topRow.NodeIndex);
 
             // Rows per page is the client height below the top area divided by RowHeight - 1,
             // rounded down, so a partly visible row does not count. Example: height 400, top 40,
             // RowHeight 21 gives 360 / 20 = 18 rows, and the scroll bar hides when 18 or fewer
             // rows are listed. RowHeight must be greater than 1.
-            if (((ClientRectangle.Height - base.TopRectangle()) / (RowHeight - 1)) >= visibleRows.Count)
+            if (((ClientRectangle.Height - base.Margin) / (RowHeight - 1)) >= visibleRows.Count)
             {
-                base.VisibleScrollBar(false);
+                base.ShowVerticalScroll = false;
             }
             else
             {
-                base.VisibleScrollBar(true);
+                base.ShowVerticalScroll = true;
             }
         }
         #endregion
@@ -463,7 +463,7 @@ namespace Janus.Windows.TimeLine
             {
                 this.internalDataTable.Columns.Add(new DataColumn(field.DataMember, field.Type));
             }
-            this.SetBindings(null, new BindingMemberInfo(string.Empty), true);
+            this.SetDataBinding(null, new BindingMemberInfo(string.Empty), true);
         }
         /// <summary>
         /// Gets the collection that holds the total for each group header.
@@ -583,7 +583,7 @@ namespace Janus.Windows.TimeLine
                         }
                         else
                         {
-                            ((TimeLineStoredFilter)filterCondition).SetAccessible(false);
+                            ((TimeLineStoredFilter)filterCondition).IsDefault = false;
                         }
                     }
                     // Handlers can cancel. In that case filterCondition keeps its previous value,
@@ -601,7 +601,7 @@ namespace Janus.Windows.TimeLine
                             }
                             else
                             {
-                                ((TimeLineStoredFilter)filterCondition).SetAccessible(true);
+                                ((TimeLineStoredFilter)filterCondition).IsDefault = true;
                             }
                         }
                         // When bound and not in the middle of a data source change, items are
@@ -614,7 +614,7 @@ namespace Janus.Windows.TimeLine
                         else
                         {
                             Apply();
-                            FormatDataRowList();
+                            FillData();
                         }
                         OnFilterApplied(EventArgs.Empty);
                     }

@@ -922,7 +922,7 @@ namespace Janus.Windows.TimeLine
 
 			measuresPending = false;
 
-			if (BottomTier.c())
+			if (BottomTier.NewSchedule)
 			{
 				if (BottomTier.Interval == TimeLineInterval.Day)
 				{
@@ -1046,7 +1046,7 @@ namespace Janus.Windows.TimeLine
 			int numOfIntervals = ClientRectangle.Width / intervalWidth;
 			columnWidth = ClientRectangle.Left;
 
-			DateTime upperDateMiddle = this.a(firstDate, BottomTier.Interval, BottomTier.Count);
+			DateTime upperDateMiddle = this.Floor(firstDate, BottomTier.Interval, BottomTier.Count);
 
 			switch (BottomTier.Interval)
 			{
@@ -1283,6 +1283,155 @@ namespace Janus.Windows.TimeLine
 		{
 			minMaxDatesPending = true;
 			InvalidateLayout();
+		}
+
+		/// <summary>
+		/// Builds the row tree, its rows and lanes from the items (FillData); the layout passes
+		/// start from it.
+		/// </summary>
+		private void UpdateMinMaxDates()
+		{
+			FillData();
+			needToFillData = false;
+		}
+
+		/// <summary>
+		/// Sets the interval width: 84 pixels scaled by IntervalSize (a percentage). The measures
+		/// that need a Graphics follow on the next paint (CalculateChunks).
+		/// </summary>
+		private void CalculateInitialTimeLineMeasures(Graphics g)
+		{
+			intervalWidth = Math.Max(1, 84 * intervalSize / 100);
+		}
+
+		/// <summary>
+		/// With clean set (no data source), the items read from the previous source and the rows
+		/// built from them are dropped.
+		/// </summary>
+		private void CleanDataSource(bool clean)
+		{
+			if (!clean)
+			{
+				return;
+			}
+			if (layoutItems.Count > 0)
+			{
+				layoutItems.Clear();
+			}
+			if (items.Count > 0)
+			{
+				items.Clear();
+			}
+			groupBuilder = null;
+			rowCache = null;
+			rootRow = null;
+			topRow = null;
+			if (tierRenderer != null)
+			{
+				tierRenderer.Clear();
+			}
+			visibleRows = null;
+			indexedItemRows = null;
+			paintedItems = null;
+			paintedSelectedItems = null;
+		}
+
+		private void SetCurrencyManager(CurrencyManager value)
+		{
+			this.currencyManager = value;
+		}
+
+		/// <summary>
+		/// Closes an open item editor when editing is turned off.
+		/// </summary>
+		private void EnableEditNotAllowed()
+		{
+			if (!allowEdit && itemEditor != null)
+			{
+				StopEdit();
+			}
+		}
+
+		/// <summary>
+		/// Filters the items again with the filter condition just loaded, as the FilterCondition
+		/// setter does.
+		/// </summary>
+		private void ResetTimeLineFilter()
+		{
+			if (currencyManager != null && !IsChangingDataSource)
+			{
+				InitSource();
+			}
+			else
+			{
+				Apply();
+				FillData();
+			}
+		}
+
+		/// <summary>
+		/// Drops the focused item, as when the selection changes.
+		/// </summary>
+		internal void ClearFocusedItem()
+		{
+			focusedItem = null;
+		}
+
+		/// <summary>
+		/// Lays the rows out again, building the row tree first when there is none yet.
+		/// </summary>
+		internal void UpdateLayouts()
+		{
+			if (groupBuilder == null || needToFillData)
+			{
+				UpdateMinMaxDates();
+			}
+			RebuildRows();
+		}
+
+		/// <summary>
+		/// After group rows are expanded or collapsed: lists the rows again, places the items in
+		/// them and repaints.
+		/// </summary>
+		internal void RefreshGroupRows()
+		{
+			FormatGroupRowList();
+			LayoutItems();
+			Invalidate();
+		}
+
+		/// <summary>
+		/// Places every item of the listed rows. An item sits in row FirstRow + Lane, counted from
+		/// topRow down in steps of RowHeight - 1 below the tiers; horizontally it spans from its
+		/// position to the end of its label or bar, in intervals from MinDate, less the part
+		/// scrolled off to the left (visibleStartPixel). Selected items are painted last.
+		/// </summary>
+		private void LayoutItems()
+		{
+			paintedItems = new ArrayList();
+			paintedSelectedItems = new ArrayList();
+			if (visibleRows == null || visibleRows.Count == 0 || topRow == null || indexedItemRows == null)
+			{
+				return;
+			}
+			int top = ClientRectangle.Top + Margin + 1;
+			foreach (TimeLineItem item in indexedItemRows)
+			{
+				int row = item.FirstRow + item.Lane;
+				float left = ClientRectangle.Left + (float)((item.Position - visibleStartPixel) * intervalWidth);
+				float width = (float)((item.LaneEnd - item.Position) * intervalWidth);
+				float y = top + (row - topRow.NodeIndex) * (RowHeight - 1);
+				item.proposedLayoutRectangle = new RectangleF(left, y, width, RowHeight - 1);
+				item.RowItemWidth = (int)(item.RealDuration * intervalWidth);
+				if (item.Selected)
+				{
+					paintedSelectedItems.Add(item);
+				}
+				else
+				{
+					paintedItems.Add(item);
+				}
+			}
 		}
 	}
 }

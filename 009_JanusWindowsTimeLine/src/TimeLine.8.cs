@@ -22,9 +22,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void UpdateFieldColumn(TimeLineField field, EditType editType)
 		{
-			// Columns change only when u() holds and bindingDataSource exists. A Change edit needs no column
+			// Columns change only when changingDataSource holds and internalDataTable exists. A Change edit needs no column
 			// work.
-			if (this.u() && this.bindingDataSource != null)
+			if (this.changingDataSource && this.internalDataTable != null)
 			{
 				switch (editType)
 				{
@@ -33,10 +33,10 @@ namespace Janus.Windows.TimeLine
 					case EditType.Add:
 						// The column name is the field's DataMember. DataColumnCollection.Add
 						// throws if that name already exists, and Remove throws if it does not.
-						this.bindingDataSource.Columns.Add(field.DataMember, field.Type);
+						this.internalDataTable.Columns.Add(field.DataMember, field.Type);
 						return;
 					case EditType.Remove:
-						this.bindingDataSource.Columns.Remove(field.DataMember);
+						this.internalDataTable.Columns.Remove(field.DataMember);
 						return;
 					case EditType.Clear:
 						this.v();
@@ -80,17 +80,17 @@ namespace Janus.Windows.TimeLine
 			// timescaleTiers and the three objects are saved as one set, and RestoreTimescales reads back
 			// exactly this set. A new tier field needs adding to both.
 			this.savedTimescaleTiers = this.timescaleTiers;
-			this.topTier.asa();
-			this.middleTier.asa();
-			this.bottomTier.asa();
+			this.topTier.SaveTweakValues();
+			this.middleTier.SaveTweakValues();
+			this.bottomTier.SaveTweakValues();
 		}
 
 		private void RestoreTimescales()
 		{
 			this.timescaleTiers = this.savedTimescaleTiers;
-			this.topTier.asb();
-			this.middleTier.asb();
-			this.bottomTier.asb();
+			this.topTier.RestoreTweakValues();
+			this.middleTier.RestoreTweakValues();
+			this.bottomTier.RestoreTweakValues();
 		}
 
 		internal void InvalidateLayout()

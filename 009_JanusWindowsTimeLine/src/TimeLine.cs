@@ -223,7 +223,6 @@ namespace Janus.Windows.TimeLine
         private bool handleItemChanged = true;
         private bool handleItemAdded = true;
         private bool handleItemDeleted = true;
-        private object bindingDataSource;
         private int itemImageIndex = -1;
         private AlphaMode backColorAlphaMode;
         private AlphaMode foreColorAlphaMode;
@@ -259,7 +258,7 @@ namespace Janus.Windows.TimeLine
         private Image collapsedHighlightImage;
         private string yearText;
         private string weekText;
-        private int intervalSize;
+        private int intervalSize = 100;
         private bool acceptsTab;
         private ToolTipWindow myToolTip;
         private BindingMemberInfo toolTipMember;

@@ -714,15 +714,15 @@ namespace Janus.Windows.TimeLine
             // Stored values are converted only when the field has a column and does not compare as
             // text. Values set before the columns existed are held as strings and become typed
             // here; the cast expects value1 and value2 to still be strings at this point.
-            if ((field != null) && (field.Column != null) && (field.CompareTarget!= FieldCompareTarget.Text))
+            if ((field != null) && (field.GetPropertyDescriptor() != null) && (field.CompareTarget!= FieldCompareTarget.Text))
             {
                 if (value1 != null)
                 {
-                    value1 = PropertyValue.ConvertValue((string)value1, field.Column.PropertyType);
+                    value1 = PropertyValue.ConvertValue((string)value1, field.GetPropertyDescriptor().PropertyType);
                 }
                 if (value2 != null)
                 {
-                    value2 = PropertyValue.ConvertValue((string)value2, field.Column.PropertyType);
+                    value2 = PropertyValue.ConvertValue((string)value2, field.GetPropertyDescriptor().PropertyType);
                 }
             }
             if (conditions != null)

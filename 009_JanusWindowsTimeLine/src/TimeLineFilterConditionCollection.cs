@@ -271,7 +271,7 @@ namespace Janus.Windows.TimeLine
             
             // Entries are stored as "Condition0" through "Condition{Count-1}", the same names
             // Serialize writes.
-            int count = ((int)info.GetValue("Count"));
+            int count = ((int)info.GetValue("Count", typeof(int)));
             for (int i = 0; i < count; i ++)
 			{
                 TimeLineFilterCondition d = new TimeLineFilterCondition();

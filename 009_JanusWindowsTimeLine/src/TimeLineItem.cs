@@ -1060,10 +1060,10 @@ namespace Janus.Windows.TimeLine
                 // A copy resolves its row through its source item.
                 if (this.BoundItem != null)
                     return this.BoundItem.DataRow;
-                // The row is looked up by this item's index in the data view, so that index must
-                // match the view's order.
-                if (this.indexInCollection >= 0 && this.TimeLine != null && this.TimeLine.DataView != null)
-					return ((IList)this.TimeLine.DataView)[this.indexInCollection];
+                // The row is looked up by this item's index in the bound list, so that index must
+                // match the list's order.
+                if (this.indexInCollection >= 0 && this.TimeLine != null && this.TimeLine.GetListManager() != null)
+					return this.TimeLine.GetListManager().List[this.indexInCollection];
                 return null;
             }
         }
@@ -1133,10 +1133,10 @@ namespace Janus.Windows.TimeLine
                     // The item is removed from the TimeLine's selection before the flag changes
                     // and added after, so the selection list follows the flag.
                     if (this.TimeLine != null && this.selected == true)
-                        this.TimeLine.RemoveSelectedTimeLineObject(this);
+                        this.TimeLine.SelectedItems.Remove(this);
                     this.selected = value;
                     if (this.TimeLine != null && this.selected == true)
-                        this.TimeLine.AddSelectedTimeLineObject(this);
+                        this.TimeLine.SelectedItems.Add(this);
                 }
             }
         }

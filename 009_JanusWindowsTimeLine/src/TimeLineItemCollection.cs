@@ -66,7 +66,7 @@ namespace Janus.Windows.TimeLine
 				// deserialized, so the control sees an item that is still empty.
 				this.timeLine.ProcessItemChange(this, item, EditType.Add);
 				property.DeserializeObject(item);
-				this.timeLine.DeserializeItemLayout(item, property.GetLayoutReader());
+				this.timeLine.UpdateItemFromLayout(item, property.GetLayoutReader());
 
 				property = info["TimeLineItem" + index];
 			}
@@ -188,7 +188,7 @@ namespace Janus.Windows.TimeLine
 		private void DoBeforeAddItem(Janus.Windows.TimeLine.TimeLineItem item)
 		{
 			if (timeLine != null)
-				timeLine.DoBeforeAddItem(item);
+				timeLine.RaiseItemAdded(item);
 		}
 
 		/// <summary>

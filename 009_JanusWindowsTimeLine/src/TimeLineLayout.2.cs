@@ -61,6 +61,10 @@ namespace Janus.Windows.TimeLine
 	public class TimeLineLayoutCollection : System.Collections.CollectionBase, IJanusXmlLayoutsSupport
 	{
 		private TimeLineLayout _parentLayout;
+		/// <summary>
+		/// Set by a layout before its child layouts are read into this collection.
+		/// </summary>
+		internal bool MergeIntoCollection;
 		private TimeLine _owner;
 
 		#region IJanusXmlLayoutsSupport Members
@@ -183,7 +187,7 @@ namespace Janus.Windows.TimeLine
 		protected override void OnInsertComplete(int index, object value)
 		{
 			((TimeLineLayout)value).SetOwner(this);
-			((TimeLineLayout)value).OnAfterSetOwner();
+			((TimeLineLayout)value).UpdateIncrementalLayout();
 		}
 
 		/// <summary>
@@ -213,7 +217,7 @@ namespace Janus.Windows.TimeLine
 		{
 			foreach (TimeLineLayout layout in this)
 			{
-				TimeLineLayout findLayout = layout.ValidationLayout();
+				TimeLineLayout findLayout = layout.GetCurrentLayout();
 
 				if (findLayout != null)
 				{

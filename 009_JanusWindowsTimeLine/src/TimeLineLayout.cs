@@ -543,7 +543,7 @@ namespace Janus.Windows.TimeLine
 				{
 					try
 					{
-						this.tag = PropertyValue.ConvertValue(tag, System.Type.GetType(tagType));
+						this.tag = PropertyValue.ConvertValue((string)tag, System.Type.GetType(tagType));
 					}
 					catch
 					{

@@ -900,7 +900,7 @@ namespace Janus.Windows.TimeLine
             System.DateTime intervalStart;
             // intervalStart is the tier boundary at or before pageStartDate. The gap between the
             // two shifts the scale left.
-            intervalStart = timeLine.a(pageStartDate, TimeLine.BottomTier.Interval, TimeLine.BottomTier.Count);
+            intervalStart = timeLine.Floor(pageStartDate, TimeLine.BottomTier.Interval, TimeLine.BottomTier.Count);
             int seconds = timeLine.secondsPerPixel;
             switch (TimeLine.BottomTier.Interval)
             {

@@ -421,11 +421,11 @@ namespace Janus.Windows.TimeLine
 			if (washMode == WashMode.System)
 			{
 
-				if (topicBreak.ThemedAreas != ThemedAreas.None 
+				if (topicBreak.ThemedAreas != ThemedArea.None 
 					&& ThemeRenderer.IsThemed(topicBreak.VisualStyle == VisualStyle.Office2003))
 				{
 					HeaderPainter uiHelpers = new HeaderPainter(null, null, SystemColors.ControlText);
-					washColor = uiHelpers.kw;
+					washColor = uiHelpers.lightColor;
 					uiHelpers.ReleaseResources();
 					uiHelpers = null;
 				}

@@ -291,15 +291,15 @@ namespace Janus.Windows.TimeLine
 
 		private void Invalidate()
 		{
-			plusYear = true;
+			newSchedule = true;
 			if (parentRef != null)
-				parentRef.P();
+				parentRef.InvalidateLayout();
 		}
 
 		private bool CheckTimescaleTiers()
 		{
 			// With no parent, any setting passes the check.
-			return (parentRef == null || parentRef.a(parentRef.TimescaleTiers));
+			return (parentRef == null || parentRef.ValidateTimescales(parentRef.TimescaleTiers));
 		}	
 
 		int tweakCount = 1;

@@ -166,6 +166,14 @@ namespace Janus.Windows.TimeLine.Internal
 		}
 
 		/// <summary>
+		/// False only for a record row whose item is hidden.
+		/// </summary>
+		public bool Visible
+		{
+			get { return this.Record == null || this.Record.Visible_; }
+		}
+
+		/// <summary>
 		/// Number of rows above this one: 0 for the source row, 1 for a first-level group.
 		/// </summary>
 		public int Level

@@ -214,7 +214,7 @@ namespace Janus.Windows.TimeLine
                 if(pressedArrowHeight!=0)
                     drawingBounds.Height =  pressedArrowHeight;
 
-                sbStyle.DrawArrow(g, drawingBounds, arrowDirection, this.mousePressed, this.mouseOver, isRtl);
+                sbStyle.DrawScrollButton(g, drawingBounds, arrowDirection, this.mousePressed, this.mouseOver, this.owner == null || this.owner.Enabled);
 			}
 		}
 
