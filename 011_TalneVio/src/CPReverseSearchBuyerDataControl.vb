@@ -118,7 +118,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " LEFT OUTER JOIN (SELECT PropertyClassificationUC AS UC, COUNT(*) AS Num" & _
                             " FROM tblPropertyClassification" & _
                             " CROSS JOIN tblABookProfile" & _
-                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY PropertyClassificationUC) TempCount" & _
                             " ON PropertyClassificationUC = TempCount.UC" & _
                             " WHERE PropertyClassTypeUC_FK " & IIf(Me.DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1" & _
@@ -146,7 +146,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblState" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY StateUC) TempCount" & _
                             " ON StateUC = TempCount.UC" & _
                             " ORDER BY 2"
@@ -182,7 +182,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblState" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY StateUC) TempCount" & _
                             " ON StateUC = TempCount.UC" & _
                             " LEFT JOIN tblCity" & _
@@ -218,7 +218,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblCity" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY CityUC) TempCount" & _
                             " ON CityUC = TempCount.UC" & _
                             " WHERE StateUC_FK IN(" & sStateUCs & ")" & _
@@ -252,7 +252,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblCity" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY CityUC) TempCount" & _
                             " ON CityUC = TempCount.UC" & _
                             " LEFT JOIN tblNeighborhood" & _
@@ -287,7 +287,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblNeighborhood" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(NeighborhoodUC AS varchar(50)) + ',', ',' + ABookProfileNeighborhoods + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY NeighborhoodUC) TempCount" & _
                             " ON NeighborhoodUC = TempCount.UC" & _
                             " WHERE CityUC_FK IN(" & sCityUCs & ")" & _
@@ -404,7 +404,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblState" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileReverseSearchBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY StateUC) TempCount" & _
                             " ON StateUC = TempCount.UC" & _
                             " WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfileStates) & ")") & _
@@ -419,7 +419,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " FROM tblCity" & _
                             " CROSS JOIN tblABookProfile" & _
                             " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " & _
-                            " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileReverseSearchBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY CityUC) TempCount" & _
                             " ON CityUC = TempCount.UC" & _
                             " WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfileCities) & ")") & _
@@ -434,7 +434,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                            " FROM tblNeighborhood" & _
                            " CROSS JOIN tblABookProfile" & _
                            " WHERE (CHARINDEX(',' + CAST(NeighborhoodUC AS varchar(50)) + ',', ',' + ABookProfileNeighborhoods + ',') > 0 " & _
-                           " AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileReverseSearchBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                           " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                            " GROUP BY NeighborhoodUC) TempCount" & _
                            " ON NeighborhoodUC = TempCount.UC" & _
                            " WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfileNeighborhoods) & ")") & _
@@ -448,7 +448,7 @@ Partial Public Class CPReverseSearchBuyerDataControl
                             " LEFT OUTER JOIN (SELECT PropertyClassificationUC AS UC, COUNT(*) AS Num" & _
                             " FROM tblPropertyClassification" & _
                             " CROSS JOIN tblABookProfile" & _
-                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & eABookProfileClassTypes.eABookProfileReverseSearchBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
+                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eBuyer & " AND ABookProfileDealViewTypeUC_FK = " & CStr(DealTypeViewUC) & ")" & _
                             " GROUP BY PropertyClassificationUC) TempCount" & _
                             " ON PropertyClassificationUC = TempCount.UC" & _
                             " WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfilePropertyTypes) & ")") & _

@@ -43,10 +43,10 @@ Public Class CustomFieldTableClassificationSetupForm
         ' The Residential level offers only Contacts and Properties.
         If ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             ScreenNames = "Contacts,Properties"
-            ScreenUCs = eSystemTable.Contact & "," & eSystemTable.Property
+            ScreenUCs = FenriLio.Enums.eTables.eContactTable & "," & FenriLio.Enums.eTables.ePropertyTable
         Else
             ScreenNames = "Contacts,Properties,Transactions,Quotes,Bids,Lease Offers"
-            ScreenUCs = eSystemTable.Contact & "," & eSystemTable.Property & "," & eSystemTable.Deal & "," & eSystemTable.Quote & "," & eSystemTable.Bid & "," & eSystemTable.LeaseOffer
+            ScreenUCs = FenriLio.Enums.eTables.eContactTable & "," & FenriLio.Enums.eTables.ePropertyTable & "," & FenriLio.Enums.eTables.eDealTable & "," & FenriLio.Enums.eTables.eQuoteTable & "," & FenriLio.Enums.eTables.eBidTable & "," & FenriLio.Enums.eTables.eLeaseTable
         End If
 
         Dim dt As DataTable = FenriLio.Functions.DataTableHelper.MakeIntoDataTable(Split(ScreenUCs, ","), Split(ScreenNames, ","))
@@ -147,9 +147,9 @@ Public Class CustomFieldTableClassificationSetupForm
         ' classification combo is emptied and hidden, so its selection reads as empty and the rows
         ' with no classification are used.
         Select Case lTableUC
-            Case eSystemTable.Property : sSql = "SELECT PropertyClassificationUC AS Value, PropertyClassificationType AS Display FROM tblPropertyClassification ORDER BY PropertyClassificationType"
-            Case eSystemTable.Contact : sSql = "SELECT ABookEntryTypeUC AS Value, ABookEntryTypeDescription AS Display FROM tblABookEntryType ORDER BY ABookEntryTypeDescription"
-            Case eSystemTable.Deal : sSql = "SELECT DealTypeUC AS Value, DealTypeDescription AS Display FROM tblDealTypes ORDER BY DealTypeDescription"
+            Case FenriLio.Enums.eTables.ePropertyTable : sSql = "SELECT PropertyClassificationUC AS Value, PropertyClassificationType AS Display FROM tblPropertyClassification ORDER BY PropertyClassificationType"
+            Case FenriLio.Enums.eTables.eContactTable : sSql = "SELECT ABookEntryTypeUC AS Value, ABookEntryTypeDescription AS Display FROM tblABookEntryType ORDER BY ABookEntryTypeDescription"
+            Case FenriLio.Enums.eTables.eDealTable : sSql = "SELECT DealTypeUC AS Value, DealTypeDescription AS Display FROM tblDealTypes ORDER BY DealTypeDescription"
             Case Else
                 cmbClassification.DataSource = Nothing
                 cmbClassification.Items.Clear()

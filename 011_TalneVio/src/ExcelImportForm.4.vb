@@ -49,7 +49,7 @@ Partial Public Class ExcelImportForm
         lblPropertyTypeQuickAddNote.Visible = False
 
         Select Case GetImportTableType()
-            Case eqTableTypes.Properties
+            Case FenriLio.Enums.eTables.ePropertyTable
 
                 ' "Property Type" is added to the required list below whether or not it is mapped;
                 ' the options group shows only when it is mapped, otherwise the single value
@@ -113,7 +113,7 @@ Partial Public Class ExcelImportForm
                     End If
                 End If
 
-            Case eqTableTypes.ABookEntries
+            Case FenriLio.Enums.eTables.eContactTable
                 If FindInGridex(gexMapFields, "TalneVio Field", "Entry Type 1 - Type", -1, False, False) = False Then
 
                     lblExtraFieldsNote.Text = "Note: The value you selected for 'Entry Type' above will be applied to all contacts that are imported in this batch."
@@ -369,8 +369,8 @@ Partial Public Class ExcelImportForm
         '   until full conversion and optimization
         '   and enforcing of relationship 1-* contacts to addresses and 1-1 entryoutput to contacts
         '   is done
-        If lret = eqTableTypes.Contacts Then
-            lret = eqTableTypes.ABookEntries
+        If lret = FenriLio.Enums.eTables.eContactTable Then
+            lret = FenriLio.Enums.eTables.eContactTable
         End If
 
         Return lret

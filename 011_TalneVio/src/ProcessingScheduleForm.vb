@@ -747,12 +747,12 @@ Public Class ProcessingScheduleForm
             Select Case eventtext
                 Case "Send Email"
                     objEmail = New SRBusinessLogic.SRBLEmailTemplates
-                    sql = objEmail.GetEmailTemplatesForUserSQL("ET.EmailTemplateUC AS Value, ET.EmailTemplateDescription AS Display", "ET.EmailTemplateDescription", "", "EmailTemplateTableUC_FK in (" & CType(Me.DealTableType, Integer) & "," & CType(Tables.Client, Integer) & "," & CType(Tables.All, Integer) & ")")
+                    sql = objEmail.GetEmailTemplatesForUserSQL("ET.EmailTemplateUC AS Value, ET.EmailTemplateDescription AS Display", "ET.EmailTemplateDescription", "", "EmailTemplateTableUC_FK in (" & CType(Me.DealTableType, Integer) & "," & CType(FenriLio.Enums.eTables.eContactTable, Integer) & "," & CType(FenriLio.Enums.eTables.eAll, Integer) & ")")
                     TalneVio.Global.Functions.GridEx.FillGridExValueList(Me.gexProcSchedule, sql, "Docs or Emails", True)
                     Me.gexProcSchedule.RootTable.Columns(e.Column.Key).EditType = EditType.MultiColumnCombo
                 Case "Create Document"
                     objDocs = New SRBusinessLogic.SRBLDocTemplate
-                    sql = objDocs.GetDocTemplatesForUserSQL("DT.DocTemplateUC AS Value, DT.DocTemplateDescription AS Display", "DT.DocTemplateDescription", "", "DocTemplateTableUC_FK in (" & CType(Me.DealTableType, Integer) & "," & CType(Tables.Client, Integer) & "," & CType(Tables.All, Integer) & ")")
+                    sql = objDocs.GetDocTemplatesForUserSQL("DT.DocTemplateUC AS Value, DT.DocTemplateDescription AS Display", "DT.DocTemplateDescription", "", "DocTemplateTableUC_FK in (" & CType(Me.DealTableType, Integer) & "," & CType(FenriLio.Enums.eTables.eContactTable, Integer) & "," & CType(FenriLio.Enums.eTables.eAll, Integer) & ")")
                     TalneVio.Global.Functions.GridEx.FillGridExValueList(Me.gexProcSchedule, sql, "Docs or Emails", True)
                     Me.gexProcSchedule.RootTable.Columns(e.Column.Key).EditType = EditType.MultiColumnCombo
                 Case Else

@@ -9,6 +9,15 @@ Partial Public Class PropertyDealSearchForm
 
 
 #Region " Class Scope Variables "
+    Private Enum eSearchType
+        eProperties = 1
+        eContacts
+    End Enum
+
+    Private Enum eSearchMode
+        ePropertySearch = 1
+        eDealSearch
+    End Enum
 
 #End Region
 

@@ -387,11 +387,11 @@ Partial Public Class RentRollImportForm
 
     Private Function GetTableText(ByVal i As Integer) As String
         Select Case i
-            Case eMainPages.ePropertyInfo
+            Case FenriLio.Enums.eTables.ePropertyTable
                 Return "Property"
-            Case eMainPages.eContactInfo
+            Case FenriLio.Enums.eTables.eContactTable
                 Return "Contacts"
-            Case eMainPages.eDealInfo
+            Case FenriLio.Enums.eTables.eDealTable
                 Return "Deals"
         End Select
     End Function

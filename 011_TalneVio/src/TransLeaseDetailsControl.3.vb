@@ -68,7 +68,7 @@ Partial Public Class TransLeaseDetailsControl
         ctuc = CLng(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(cmbTenant))
 
         'this is so the email has the record in both the contact history and the specific deal history
-        deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(LeasingUC, eGeneralDeals.eLease)
+        deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(LeasingUC, FenriLio.Enums.eDealTypes.eLeasingDeal)
 
         'get the user control for the frm email options
         frmMessage = New frmEmailOptions()
@@ -537,7 +537,7 @@ Partial Public Class TransLeaseDetailsControl
                 ctuc = CLng(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(cmbBroker))
 
                 'this is so the email has the record in both the contact history and the specific deal history
-                deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(offeruc, eGeneralDeals.eLease)
+                deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(offeruc, FenriLio.Enums.eDealTypes.eLeasingDeal)
 
                 'get the user control for the frm email options
                 frmMessage = New frmEmailOptions()
@@ -588,7 +588,7 @@ Partial Public Class TransLeaseDetailsControl
                 ctuc = CLng(TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(cmbCoBroker))
 
                 'this is so the email has the record in both the contact history and the specific deal history
-                deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(offeruc, eGeneralDeals.eLease)
+                deal = TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(offeruc, FenriLio.Enums.eDealTypes.eLeasingDeal)
 
 
                 'get the user control for the frm email options

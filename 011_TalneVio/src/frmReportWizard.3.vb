@@ -506,15 +506,15 @@ Partial Public Class frmReportWizard
     Dim sb As String = ""
 
     If myReportCriteria.brokerageSelected Then
-      sb = "'" & enumDealType.BrokerageDeal & "'"
+      sb = "'" & FenriLio.Enums.eDealTypes.eBrokerageDeal & "'"
     End If
 
     If myReportCriteria.financingSelected Then
-      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & enumDealType.FinancingDeal & "'", "'" & enumDealType.FinancingDeal & "'"))
+      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & FenriLio.Enums.eDealTypes.eFinancingDeal & "'", "'" & FenriLio.Enums.eDealTypes.eFinancingDeal & "'"))
     End If
 
     If myReportCriteria.leasingSelected Then
-      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & enumDealType.LeasingDeal & "'", "'" & enumDealType.LeasingDeal & "'"))
+      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & FenriLio.Enums.eDealTypes.eLeasingDeal & "'", "'" & FenriLio.Enums.eDealTypes.eLeasingDeal & "'"))
     End If
 
     ' either No Property will be selected here or Deal(Brokerage, Financing or Leasing)
@@ -523,7 +523,7 @@ Partial Public Class frmReportWizard
     ' Other wise when No Deal has selected along with some Deal the combination of both will be shown
 
     If sb = "" Then
-      sb = "'" & enumDealType.LeasingDeal & "', " & "'" & enumDealType.FinancingDeal & "', " & "'" & enumDealType.BrokerageDeal & "'"
+      sb = "'" & FenriLio.Enums.eDealTypes.eLeasingDeal & "', " & "'" & FenriLio.Enums.eDealTypes.eFinancingDeal & "', " & "'" & FenriLio.Enums.eDealTypes.eBrokerageDeal & "'"
     End If
 
     Dim i As Integer

@@ -503,7 +503,7 @@ Partial Public Class TransBidDetailsControl
 
             brokerUC = Functions.ComboBox.GetComboSelectionValue(cmbBroker)
             ' Email options take the general deal key derived from the brokerage-side deal.
-            dealuc = Functions.Deals.GetGeneralDealFromSpecificDeal(BrokerageUC, eDealType.BrokerageSide)
+            dealuc = Functions.Deals.GetGeneralDealFromSpecificDeal(BrokerageUC, FenriLio.Enums.eDealTypes.eBrokerageDeal)
             Dim frmOpen As New frmEmailOptions
             frmOpen.openEmailOptions(frmEmailOptions.comingFromForms.eBid, mUniqueCode, brokerUC, 0, "", dealuc, 0, False, 0, "")
 
@@ -806,7 +806,7 @@ Partial Public Class TransBidDetailsControl
         'Make sure we have a buyer selected, otherwise don't do anything...
         If Not cmbBidder.SelectedItem Is Nothing Then
             bidderUC = Functions.ComboBox.GetComboSelectionValue(cmbBidder)
-            dealuc = Functions.Deals.GetGeneralDealFromSpecificDeal(BrokerageUC, eDealType.BrokerageSide)
+            dealuc = Functions.Deals.GetGeneralDealFromSpecificDeal(BrokerageUC, FenriLio.Enums.eDealTypes.eBrokerageDeal)
             Dim frmOpen As New frmEmailOptions
             frmOpen.openEmailOptions(frmEmailOptions.comingFromForms.eBid, mUniqueCode, bidderUC, 0, "", dealuc, 0, False, 0, "")
         End If
