@@ -339,7 +339,7 @@ Partial Public Class ContactForm
                     Else
                         Dim contactOwner As String
                         Dim security As SRBusinessLogic.SRBLUserSecurity = New SRBusinessLogic.SRBLUserSecurity
-                        If security.HasSecurityRight(dsSecurityRights, eSecurityRight.AddressBookSoftwareLevel2) Then
+                        If security.HasSecurityRight(dsSecurityRights, eSecurityRight.eViewDuplicateContactList) Then
                             contactOwner = objContact.GetContactOwner(dupeABookUC)
                             ' An empty owner means the duplicate is public.
                             If contactOwner = "" Then

@@ -60,7 +60,7 @@ Partial Public Class ContactForm
                     If mEditMode = DataFormEditMode.ViewOnly Then
                         frmContactOwnership.OpenForViewOwnership(z, mContact.FileAs)
                     ElseIf InStr("," & LCase(IdsForAllContactsLists) & ",", "," & LCase(mContact.OwnerID) & ",") _
-                    Or io.HasSecurityRight(dsSecurityRights, eSecurityRight.CanMakeItemsOwnedByMeAndCanTakeOwnershipOfItems) Or mContact.UniqueCode = 0 Then
+                    Or io.HasSecurityRight(dsSecurityRights, eSecurityRight.eEditContactOwnership) Or mContact.UniqueCode = 0 Then
                         Dim ccoi As sContactOwnershipInfo = frmContactOwnership.OpenForEditOwnership(z, mContact.FileAs)
                         If Not ccoi.Cancel Then
                             mContact.IsPrivate = ccoi.IsPrivate
@@ -408,7 +408,7 @@ Partial Public Class ContactForm
         ' Security rights gate commands only above PersonalSolo. At PersonalSolo, delete stays
         ' enabled and ownership is hidden.
         If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
-            If sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.CanDeleteDataAndPrint) = False Then
+            If sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eDeleteContacts) = False Then
                 UiCommandManager1.CommandBars.Item("CommandBar1").Commands.Item("cmdDelete2").Visible = Janus.Windows.UI.InheritableBoolean.False
             Else
                 UiCommandManager1.CommandBars.Item("CommandBar1").Commands.Item("cmdDelete2").Visible = Janus.Windows.UI.InheritableBoolean.True
@@ -426,7 +426,7 @@ Partial Public Class ContactForm
                 ' Only the owner, or a user with the take-ownership right, may share with other
                 ' users' lists.
                 If mContact.OwnerID = PublicVariables.CurrentUserID _
-                Or sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.CanMakeItemsOwnedByMeAndCanTakeOwnershipOfItems) _
+                Or sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactOwnership) _
                 Then
                     cmdAddToOtherUsersLists.IsEnabled = True
                 Else
@@ -472,7 +472,7 @@ Partial Public Class ContactForm
         Else
             If mContact.OwnerID = "" Then 'if it has no owner then everyone can edit it if they have the rights to edit contacts
                 secure = New SRBusinessLogic.SRBLUserSecurity
-                If secure.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.CanEnterAndEditContacts) Then
+                If secure.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
                     mEditMode = DataFormEditMode.Edit
                 Else
                     mEditMode = DataFormEditMode.ViewOnly
@@ -508,7 +508,7 @@ Partial Public Class ContactForm
                 End If
                 If Me.EditMode = DataFormEditMode.ViewOnly Then
                     secure = New SRBusinessLogic.SRBLUserSecurity
-                    If secure.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.CanModifyPrivateNotesAndDeleteAssignmentsForOtherUsersAndRelatedItems) Then
+                    If secure.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactsOfOthers) Then
                         mEditMode = DataFormEditMode.Edit
                     Else
                         mEditMode = DataFormEditMode.ViewOnly

@@ -364,9 +364,9 @@ NextIteration:
 
         ' Get the security rights 
         If clsSYSATRAGlobal.SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
-            viewAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewAllProperties)
-            updateAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eUpdateAllProperties)
-            createAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eCreateAllProperties)
+            viewAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewPropertiesofOthers)
+            updateAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewContactsOfOthers)
+            createAllDocs = SecurityBL.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eApproveTransactions)
         Else
             viewAllDocs = True
             updateAllDocs = True

@@ -63,45 +63,45 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         ' Add the criteria to the where clause for the property
         If Trim(txtID.Text) <> "" Then
             ' UC
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyUC", Trim(txtID.Text), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyUC", Trim(txtID.Text), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
         End If
         If Trim(txtFileAsName.Text) <> "" Then
             ' File as name
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyFileAsName", Trim(txtFileAsName.Text), eDataType.eText, eTextMatchType.eBeginningMatchOnly, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyFileAsName", Trim(txtFileAsName.Text), eDataType.eText, eTextMatchType.Front, ciConjuctionOperator)
         End If
         If Trim(txtStreetNumber.Text) <> "" Then
             ' Street number
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyStreetNumber", Trim(txtStreetNumber.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyStreetNumber", Trim(txtStreetNumber.Text), eDataType.eText, eTextMatchType.Exact, ciConjuctionOperator)
         End If
         If Trim(txtStreetName.Text) <> "" Then
             ' Street name
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyStreetName", Trim(txtStreetName.Text), eDataType.eText, eTextMatchType.eBeginningMatchOnly, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyStreetName", Trim(txtStreetName.Text), eDataType.eText, eTextMatchType.Front, ciConjuctionOperator)
         End If
         If Trim(txtCity.Text) <> "" Then
             ' City
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyCity", Trim(txtCity.Text), eDataType.eText, eTextMatchType.eEndingMatchOnly, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyCity", Trim(txtCity.Text), eDataType.eText, eTextMatchType.Back, ciConjuctionOperator)
         End If
         If Trim(txtState.Text) <> "" Then
             ' State
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyState", Trim(txtState.Text), eDataType.eText, eTextMatchType.eEndingMatchOnly, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyState", Trim(txtState.Text), eDataType.eText, eTextMatchType.Back, ciConjuctionOperator)
         End If
         If Trim(txtZip.Text) <> "" Then
             ' Zip
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyZip", Trim(txtZip.Text), eDataType.eText, eTextMatchType.eBeginningMatchOnly, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyZip", Trim(txtZip.Text), eDataType.eText, eTextMatchType.Front, ciConjuctionOperator)
         End If
         If Trim(txtPropertyClassification.Text) <> "" Then
             ' Property Classification
-            strPropertyWhere = AddToW(strPropertyWhere, "PC.PropertyClassificationType", Trim(txtPropertyClassification.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "PC.PropertyClassificationType", Trim(txtPropertyClassification.Text), eDataType.eText, eTextMatchType.Exact, ciConjuctionOperator)
         End If
         lngTempLongForComboValue = Val(GetComboSelectionValue(cmbMainContact))
         If lngTempLongForComboValue <> 0 Then
             ' Main contact guid
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyMainContactABookUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyMainContactABookUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
         End If
         lngTempLongForComboValue = Val(GetComboSelectionValue(cmbOwner))
         If lngTempLongForComboValue <> 0 Then
             ' Owner guid
-            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyOwningEntityAbookUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "P.PropertyOwningEntityAbookUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
         End If
 
         ' total sq ft from, total sq ft to
@@ -131,10 +131,10 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         ' residential or commercial
         If optResidential.Checked = True Then
             ' Residential properties only
-            strPropertyWhere = AddToW(strPropertyWhere, "PC.PropertyClassTypeUC_FK", CStr(1), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "PC.PropertyClassTypeUC_FK", CStr(1), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
         ElseIf optCommercial.Checked = True Then
             ' Non residential properties only (any property not classified as residential is seen as commercial)
-            strPropertyWhere = AddToW(strPropertyWhere, "NOT PC.PropertyClassTypeUC_FK", CStr(1), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+            strPropertyWhere = AddToW(strPropertyWhere, "NOT PC.PropertyClassTypeUC_FK", CStr(1), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
         End If
 
         ' Property date entered from, Property date entered to
@@ -235,7 +235,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 lngTempLongForComboValue = Val(GetComboSelectionValue(cmbFinancingLoanType))
                 If lngTempLongForComboValue <> 0 Then
                     ' Loan Type Uc
-                    strFinancingDealWhere = AddToW(strFinancingDealWhere, "DF.DealFinancingLoanTypeUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+                    strFinancingDealWhere = AddToW(strFinancingDealWhere, "DF.DealFinancingLoanTypeUC_FK", CStr(lngTempLongForComboValue), eDataType.eNumber, eTextMatchType.Exact, ciConjuctionOperator)
                 End If
 
                 strReturnMessage = "Financing Deal(s) Found"
@@ -309,13 +309,13 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         If tabDealCriteria.SelectedIndex > 0 Then
             If Trim(txtFileNum.Text & "") <> "" Then
                 ' file #
-                strFinancingDealWhere = AddToW(strFinancingDealWhere, "D.FileNumber", Trim(txtFileNum.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, ciConjuctionOperator)
+                strFinancingDealWhere = AddToW(strFinancingDealWhere, "D.FileNumber", Trim(txtFileNum.Text), eDataType.eText, eTextMatchType.Exact, ciConjuctionOperator)
             End If
             If Trim(txtStatus.Text) <> "" Then
                 ' Status code OR description
                 strTempWhere1 = ""
-                strTempWhere1 = AddToW(strTempWhere1, "S.StatusCode", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.OrOP)
-                strTempWhere1 = AddToW(strTempWhere1, "S.StatusDescription", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.eMatchBeginningAndEnd, eConjuctionOperator.OrOP)
+                strTempWhere1 = AddToW(strTempWhere1, "S.StatusCode", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.Exact, eConjuctionOperator.OrOP)
+                strTempWhere1 = AddToW(strTempWhere1, "S.StatusDescription", Trim(txtStatus.Text), eDataType.eText, eTextMatchType.Exact, eConjuctionOperator.OrOP)
                 If strTempWhere1 <> "" Then
                     strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If

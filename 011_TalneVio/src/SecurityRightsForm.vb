@@ -426,8 +426,8 @@ Public Class SecurityRightsForm
             ' app flags are rebuilt.
             ZallaLix.clsSYSATRAGlobal.dsSecurityRights = TalneVio.Global.Functions.User.FillSecurityRightsDataSet(FenriLio.PublicVariables.CurrentUserID, "")
 
-            If objNewGroup.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ViewProperties) = True Then TalneVioApp.CanViewPrivateProperties = True Else TalneVioApp.CanViewPrivateProperties = False
-            If objNewGroup.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ApproveTransactions) = True Then TalneVioApp.CanApprove = True Else TalneVioApp.CanApprove = False
+            If objNewGroup.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) = True Then TalneVioApp.CanViewPrivateProperties = True Else TalneVioApp.CanViewPrivateProperties = False
+            If objNewGroup.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eApproveTransactions) = True Then TalneVioApp.CanApprove = True Else TalneVioApp.CanApprove = False
 
             ' Lets the calling user form list a newly created group.
             If Not caller Is Nothing Then caller.UserControl1.PopulateCombos()
@@ -601,8 +601,8 @@ Public Class SecurityRightsForm
         ' ResetSuperviosorAndAssistantsVariables reads them.
         ZallaLix.clsSYSATRAGlobal.dsSecurityRights = TalneVio.Global.Functions.User.FillSecurityRightsDataSet(FenriLio.PublicVariables.CurrentUserID, "")
 
-        If objCanViewPrivateProperties.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ViewProperties) = True Then TalneVioApp.CanViewPrivateProperties = True Else TalneVioApp.CanViewPrivateProperties = False
-        If objCanViewPrivateProperties.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ApproveTransactions) = True Then TalneVioApp.CanApprove = True Else TalneVioApp.CanApprove = False
+        If objCanViewPrivateProperties.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) = True Then TalneVioApp.CanViewPrivateProperties = True Else TalneVioApp.CanViewPrivateProperties = False
+        If objCanViewPrivateProperties.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eApproveTransactions) = True Then TalneVioApp.CanApprove = True Else TalneVioApp.CanApprove = False
 
         'need to update the Supervisor and Assistant variables and lists
         ResetSuperviosorAndAssistantsVariables()
@@ -810,7 +810,7 @@ Public Class SecurityRightsForm
         FenriLio.PublicVariables.FullSAAGidsList = TalneVio.Global.Functions.User.GetUserIDsForAssortedLists(FenriLio.PublicVariables.CurrentUserID, True, True, True)
         FenriLio.PublicVariables.FullSAAGucsList = TalneVio.Global.Functions.User.GetUCsForAssortedLists(ZallaLix.Global.PublicVariables.CurrentUserContactInfo.UniqueCode, True, True, True)
 
-        If objTempSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.ViewAllProperties) = True Then
+        If objTempSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eViewPropertiesofOthers) = True Then
             FenriLio.PublicVariables.IdsForAllContactsLists = ""
         Else
             FenriLio.PublicVariables.IdsForAllContactsLists = TalneVio.Global.Functions.User.GetIdsForAllContactsLists(ZallaLix.clsSYSATRAGlobal.dsSupervisorsAndAssistants, FenriLio.PublicVariables.CurrentUserID)

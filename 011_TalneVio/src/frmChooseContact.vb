@@ -88,7 +88,7 @@ Public Class frmChooseContact
         ' Column order matters. HiddenValue must be column 0 because the sync and NOT IN lists
         ' read index 0, and Display must be column 1 because it is the search column.
         SQL = "SELECT DISTINCT tblAddressBook.ABookUniqueCode AS HiddenValue, tblAddressBook.ABookFileAs AS Display"
-        If Global.ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.eBasic OrElse myUserSecurity.HasSecurityRight(Global.ZallaLix.clsSYSATRAGlobal.dsSecurityRights, Global.FenriLio.Enums.eSecurityRight.ContactVisibility) Then
+        If Global.ZallaLix.clsSYSATRAGlobal.SoftwareLevel = Global.FenriLio.Enums.eSoftwareLevel.eBasic OrElse myUserSecurity.HasSecurityRight(Global.ZallaLix.clsSYSATRAGlobal.dsSecurityRights, Global.FenriLio.Enums.eSecurityRight.eViewContactsOfOthers) Then
             If usersonly Then
                 FromSQL = "FROM tblAddressBook INNER JOIN tblUserSecurity ON tblAddressBook.ABookUniqueCode = tblUserSecurity.ABookUniqueCode_FK LEFT JOIN tblABookEntryTypeDetail ON tblAddressBook.ABookUniqueCode = tblABookEntryTypeDetail.ABookUniqueCode_FK LEFT JOIN tblABookEntryType ON tblABookEntryTypeDetail.ABookEntryTypeUC_FK = tblABookEntryType.ABookEntryTypeUC" & AdditionalJoin2
             Else

@@ -917,8 +917,8 @@ Public Class frmReportViewer
         Dim enableDeleteDeal As Boolean
 
         Dim myCriteria As ZallaLix.clsReportCriteria = pReportCriteria
-        enableEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateEdit_Deals)
-        enableDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateDelete_Deals)
+        enableEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
+        enableDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
         dr = sr.loadTransShortData(PublicVariables.UcsForAllPropsDealsLists, AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists,
                                    CanViewPrivateProperties, CanApprove, enableEditDeal, enableDeleteDeal, myCriteria, reportType)
         If dr Is Nothing Then
@@ -1000,13 +1000,13 @@ Public Class frmReportViewer
                                                             True, _
                                                             True)
             Case 2
-                canView = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.Does_users_have_access_to_view_a_list_of_all_contacts_even_private_1)
+                canView = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewContactsOfOthers)
                 dr = sr.loadGeneralDataset(pReportCriteria, "", False, PublicVariables.IdsForAllContactsLists, True, True, True, True, canView)
             Case 3
                 ' use an asssign if then to separate out the 2 different methods here
                 ' security rights distinguish between short and long but it
                 ' applies to both here  Jan 5, 2009
-                canView = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.Does_users_have_access_to_view_a_list_of_all_contacts_even_private_1)
+                canView = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewContactsOfOthers)
                 ' 12/16/08 Added MCI UC variable to pass to the method here.  private real to do the diff.
                 dr = sr.loadGeneralDataset(pReportCriteria, "", False, PublicVariables.IdsForAllContactsLists, True, True, True, True, canView)
 
@@ -1053,8 +1053,8 @@ Public Class frmReportViewer
             Case 14
                 Dim canEditDeal As Boolean
                 Dim canDeleteDeal As Boolean
-                canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateEdit_Deals)
-                canDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateDelete_Deals)
+                canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
+                canDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _
@@ -1065,8 +1065,8 @@ Public Class frmReportViewer
             Case 17
                 Dim canEditDeal As Boolean
                 Dim canDeleteDeal As Boolean
-                canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateEdit_Deals)
-                canDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CreateDelete_Deals)
+                canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
+                canDeleteDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _

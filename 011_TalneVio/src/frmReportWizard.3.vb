@@ -246,7 +246,7 @@ Partial Public Class frmReportWizard
         ' When user has the report rights for to checkout the other people contact list combine list should be unchecked and disableGrid.
         ' otherwise the list should be chechedout only their own ones.
 
-        If (objUserSecurity.HasSecurityRight(dsSecurityRights, eSecurityRight.ReportRightsPrintOtherPeopleContacts)) Then
+        If (objUserSecurity.HasSecurityRight(dsSecurityRights, eSecurityRight.ePrintContactsOfOthers)) Then
           optOthersContacts.Visible = True
           grdUsers.Visible = True
           lblUsers.Visible = True

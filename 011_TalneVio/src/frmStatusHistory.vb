@@ -39,7 +39,7 @@ Public Class frmStatusHistory
         Me.DealUC = newDealUC
         Me.currentDealType = dealType
 
-        If Not bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.StatusHistoryEdit) Then
+        If Not bl.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditTransactionStatusChangedHistory) Then
             Me.FillStatusHistoryGridExNotEditable(dealType)
             Me.cmdSave.Enabled = False
             Me.cmdDelete.Enabled = False

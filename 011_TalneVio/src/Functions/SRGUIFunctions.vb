@@ -167,18 +167,18 @@ SkipTest:
                 IdsForMyContactsLists = User.GetIdsForMyContactsLists(clsSYSATRAGlobal.dsSupervisorsAndAssistants, LoginName)
                 FullSAAGidsList = User.GetUserIDsForAssortedLists(CurrentUserID, True, True, True)
                 FullSAAGucsList = User.GetUCsForAssortedLists(CInt(uc), True, True, True)
-                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.PermissionToViewAllContacts) Then
+                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewContactsOfOthers) Then
                     IdsForAllContactsLists = ""
                 Else
                     IdsForAllContactsLists = User.GetIdsForAllContactsLists(clsSYSATRAGlobal.dsSupervisorsAndAssistants, LoginName)
                 End If
                 UcsForMyPropsDealsLists = User.GetUCsForMyPropsDealsLists(clsSYSATRAGlobal.dsSupervisorsAndAssistants, CInt(uc))
-                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CanViewPrivateProperties) Then
+                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewPropertiesofOthers) Then
                     TalneVioApp.CanViewPrivateProperties = True
                 Else
                     TalneVioApp.CanViewPrivateProperties = False
                 End If
-                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.CanApprove) Then
+                If UserSec.HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eApproveTransactions) Then
                     TalneVioApp.CanApprove = True
                 Else
                     TalneVioApp.CanApprove = False
