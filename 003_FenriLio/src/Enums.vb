@@ -421,6 +421,7 @@ Public Class Enums
 
 	Public Enum eUserOptions
 		eSyncOutlookCategories = 1
+		eOutlookUnmappedCategoriesAction
 	End Enum
 
 End Class

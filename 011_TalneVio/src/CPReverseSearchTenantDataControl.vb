@@ -65,7 +65,7 @@ Partial Public Class CPReverseSearchTenantDataControl
         Dim strSql As String = "SELECT PropertyClassificationUC AS HiddenUC, PropertyClassificationType AS Display, TempCount.Num" & _
                            " FROM tblPropertyClassification LEFT OUTER JOIN (SELECT PropertyClassificationUC AS UC, COUNT(*) AS Num" & _
                            " FROM tblPropertyClassification CROSS JOIN tblABookProfile" & _
-                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
+                            " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                             " GROUP BY PropertyClassificationUC) TempCount" & _
                            " ON PropertyClassificationUC = TempCount.UC" & _
                            " WHERE PropertyClassTypeUC_FK " & IIf(DealTypeViewUC = eABookProfileDealViewTypes.eCommercial, "<>", "=") & "1" & _
@@ -93,7 +93,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                            " FROM tblState LEFT OUTER JOIN (SELECT StateUC AS UC, COUNT(*) AS Num" & _
                            " FROM tblState CROSS JOIN tblABookProfile" & _
                            " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " & _
-                           " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
+                           " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
                            " GROUP BY StateUC) TempCount" & _
                            " ON StateUC = TempCount.UC ORDER BY 2"
         Dim dt As DataTable = [Global].Functions.Data.GetDataTable(strSql, False)
@@ -119,7 +119,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                   " FROM tblState LEFT OUTER JOIN (SELECT StateUC AS UC, COUNT(*) AS Num" & _
                   " FROM tblState CROSS JOIN tblABookProfile" & _
                   " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " & _
-                  " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
+                  " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
                   " GROUP BY StateUC) TempCount" & _
                   " ON StateUC = TempCount.UC" & _
                   " LEFT JOIN tblCity ON tblState.StateUC=tblCity.StateUC_FK" & _
@@ -145,7 +145,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                            " FROM tblCity LEFT OUTER JOIN (SELECT CityUC AS UC, COUNT(*) AS Num" & _
                            " FROM tblCity CROSS JOIN tblABookProfile" & _
                            " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " & _
-                           " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
+                           " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
                            " GROUP BY CityUC) TempCount" & _
                            " ON CityUC = TempCount.UC" & _
                            " WHERE StateUC_FK IN(" & strStateUCs & ")" & _
@@ -176,7 +176,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                   " FROM tblCity LEFT OUTER JOIN (SELECT CityUC AS UC, COUNT(*) AS Num" & _
                   " FROM tblCity CROSS JOIN tblABookProfile" & _
                   " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " & _
-                  " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
+                  " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
                   " GROUP BY CityUC) TempCount" & _
                   " ON CityUC = TempCount.UC" & _
                   " LEFT JOIN tblNeighborhood ON tblCity.CityUC=tblNeighborhood.CityUC_FK" & _
@@ -202,7 +202,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                            " FROM tblNeighborhood LEFT OUTER JOIN (SELECT NeighborhoodUC AS UC, COUNT(*) AS Num" & _
                            " FROM tblNeighborhood CROSS JOIN tblABookProfile" & _
                            " WHERE (CHARINDEX(',' + CAST(NeighborhoodUC AS varchar(50)) + ',', ',' + ABookProfileNeighborhoods + ',') > 0 " & _
-                           " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
+                           " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" & _
                            " GROUP BY NeighborhoodUC) TempCount" & _
                            " ON NeighborhoodUC = TempCount.UC" & _
                            " WHERE CityUC_FK IN(" & strCityUCs & ")" & _
@@ -329,7 +329,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                            " FROM tblState LEFT OUTER JOIN (SELECT StateUC AS UC, COUNT(*) AS Num" &
                            " FROM tblState CROSS JOIN tblABookProfile" &
                            " WHERE (CHARINDEX(',' + CAST(StateUC AS varchar(50)) + ',', ',' + ABookProfileStates + ',') > 0 " &
-                           " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
+                           " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                            " GROUP BY StateUC) TempCount" &
                            " ON StateUC = TempCount.UC" &
                            " WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", "IN (" & Profile.ABookProfileStates & ")") &
@@ -341,7 +341,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                   " FROM tblCity LEFT OUTER JOIN (SELECT CityUC AS UC, COUNT(*) AS Num" &
                   " FROM tblCity CROSS JOIN tblABookProfile" &
                   " WHERE (CHARINDEX(',' + CAST(CityUC AS varchar(50)) + ',', ',' + ABookProfileCities + ',') > 0 " &
-                  " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
+                  " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                   " GROUP BY CityUC) TempCount" &
                   " ON CityUC = TempCount.UC" &
                   " WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", "IN (" & Profile.ABookProfileCities & ")") &
@@ -354,7 +354,7 @@ Partial Public Class CPReverseSearchTenantDataControl
                   " FROM tblNeighborhood LEFT OUTER JOIN (SELECT NeighborhoodUC AS UC, COUNT(*) AS Num" &
                   " FROM tblNeighborhood CROSS JOIN tblABookProfile" &
                   " WHERE (CHARINDEX(',' + CAST(NeighborhoodUC AS varchar(50)) + ',', ',' + ABookProfileNeighborhoods + ',') > 0 " &
-                  " AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
+                  " AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                   " GROUP BY NeighborhoodUC) TempCount" &
                   " ON NeighborhoodUC = TempCount.UC" &
                   " WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", "IN (" & Profile.ABookProfileNeighborhoods & ")") &
@@ -365,7 +365,7 @@ Partial Public Class CPReverseSearchTenantDataControl
         strSql = "SELECT PropertyClassificationUC AS HiddenUC, PropertyClassificationType AS Display, TempCount.Num" &
                  " FROM tblPropertyClassification LEFT OUTER JOIN (SELECT PropertyClassificationUC AS UC, COUNT(*) AS Num" &
                  " FROM tblPropertyClassification CROSS JOIN tblABookProfile" &
-                  " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & ZallaLix.clsAddressBookSearchProfile.eABookTypeUC.Tenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
+                  " WHERE (CHARINDEX(',' + CAST(PropertyClassificationUC AS varchar(50)) + ',', ',' + ABookProfilePropertyTypes + ',') > 0 AND ABookProfileClassTypeUC_FK = " & FenriLio.Enums.eABookProfileTypes.eTenant & " AND ABookProfileDealViewTypeUC_FK = " & DealTypeViewUC & ")" &
                   " GROUP BY PropertyClassificationUC) TempCount" &
                  " ON PropertyClassificationUC = TempCount.UC" &
                  " WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & Profile.ABookProfilePropertyTypes & ")") &

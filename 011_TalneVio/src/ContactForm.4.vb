@@ -92,12 +92,12 @@ Partial Public Class ContactForm
                 Dim bLu As New SRBLUserSecurity
                 ' The owner is left out of the candidates. Single quotes are doubled so the owner
                 ' ID can sit inside the filter string, e.g. O'Neil becomes O''Neil.
-                Dim dtUsers As DataTable = bLu.GetUsersForUser(ZallaLix.PublicVariables.AdminSettings.TeamSettings, MyTeams, "Value", "Display", "", "AB.ABookFileAs", "AB.ABookFileAs", "", "", "UserID <> '" & Replace(mContact.OwnerID, "'", "''") & "'", "")
+                Dim dtUsers As DataTable = bLu.GetUsersForUser(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, MyTeams, "Value", "Display", "", "AB.ABookFileAs", "AB.ABookFileAs", "", "", "UserID <> '" & Replace(mContact.OwnerID, "'", "''") & "'", "")
                 Dim aids As String = mANYc.GetABookWatchersForSql(mContact.UniqueCode)
                 ' When there are no watchers, '' is used so the IN list is never empty, which SQL
                 ' would reject.
-                Dim dtCurrent As DataTable = bLu.GetUsersForUser(ZallaLix.PublicVariables.AdminSettings.TeamSettings, MyTeams, "Value", "Display", "", "AB.ABookFileAs", "AB.ABookFileAs", "", "", "UserID IN (" & CStr(IIf(aids = "", "''", aids)) & ")", "")
-                frmChoose.OpenChooseFormWithSearch(dtUsers, dtCurrent, "Value", 0, "Assign " & mContact.FileAs & " to users' lists", False, False, "", "", False, False, False, mContact.FileAs & " is owned by " & Functions.Contact.GetContactFileAsName(CType(ZallaLix.PublicVariables.CurrentUserContactInfo, clsAddressBook).UniqueCode) & ".", False, "")
+                Dim dtCurrent As DataTable = bLu.GetUsersForUser(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, MyTeams, "Value", "Display", "", "AB.ABookFileAs", "AB.ABookFileAs", "", "", "UserID IN (" & CStr(IIf(aids = "", "''", aids)) & ")", "")
+                frmChoose.OpenChooseFormWithSearch(dtUsers, dtCurrent, "Value", 0, "Assign " & mContact.FileAs & " to users' lists", False, False, "", "", False, False, False, mContact.FileAs & " is owned by " & Functions.Contact.GetContactFileAsName(CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, clsAddressBook).UniqueCode) & ".", False, "")
                 ' Every row left in dtCurrent after the chooser closes is added to that user's
                 ' list. This loop only adds; it never removes anyone.
                 For i As Integer = 0 To dtCurrent.Rows.Count - 1
@@ -284,7 +284,7 @@ Partial Public Class ContactForm
         dtEntities.Columns("Name").ColumnName = "HiddenName"
         dtEntities.Columns("% Ownership").ColumnName = "HiddenPercentOwnership"
         frmChooseContact2 = New frmChooseContact
-        frmChooseContact2.OpenChooseFormWithSearch(dtEntities, "Hidden_UC", 0, "Member Entities", False, False, "", "", False, False, False, "", "", strExtraReturnColumns, strWhere, FenriLio.Enums.eABookClassTypes.AllTypes, True, False, False, -1, "", False)
+        frmChooseContact2.OpenChooseFormWithSearch(dtEntities, "Hidden_UC", 0, "Member Entities", False, False, "", "", False, False, False, "", "", strExtraReturnColumns, strWhere, FenriLio.Enums.eABookClassTypes.eNone, True, False, False, -1, "", False)
         ' Restore the original column names before rebinding, because
         ' FillMemberEntityCollectionObject reads "% Ownership".
         dtEntities.Columns("HiddenName").ColumnName = "Name"
@@ -437,7 +437,7 @@ Partial Public Class ContactForm
                 ' caption reflects the user's current relationship to the contact.
                 If mContact.OwnerID <> "" And mEditMode = DataFormEditMode.ViewOnly Then
                     cmdAddRemoveToMyContacts.Enabled = Janus.Windows.UI.InheritableBoolean.False
-                ElseIf c.GetUserContactRelationship(mContact.UniqueCode, PublicVariables.CurrentUserID) <> SRBLAddressBook.eUserContactRelationships.NoRelationship Then
+                ElseIf c.GetUserContactRelationship(mContact.UniqueCode, PublicVariables.CurrentUserID) <> SRBLAddressBook.eUserContactRelationships.eNotRelated Then
                     cmdAddRemoveToMyContacts.Text = "Remove From My Contacts"
                 Else
                     cmdAddRemoveToMyContacts.Text = "Add To My Contacts"

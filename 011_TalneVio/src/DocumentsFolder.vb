@@ -37,10 +37,10 @@ Public Class DocumentsFolder
 		If filetype = 
 		 "WORD" Then
 
-			' eTables.None and 0 create the document without linking it to any record.
-			TalneVio.Global.Functions.Document.NewWordDocument(FenriLio.Enums.eTables.None, 0, False)
+			' eTables.eNotSpecified and 0 create the document without linking it to any record.
+			TalneVio.Global.Functions.Document.NewWordDocument(FenriLio.Enums.eTables.eNotSpecified, 0, False)
 		ElseIf filetype = "EXCEL" Then
-			TalneVio.Global.Functions.Document.NewExcel(FenriLio.Enums.eTables.None, 0, False)
+			TalneVio.Global.Functions.Document.NewExcel(FenriLio.Enums.eTables.eNotSpecified, 0, False)
 		End If
 
 	End Sub

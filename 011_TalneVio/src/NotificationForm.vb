@@ -834,7 +834,7 @@ Public Class NotificationForm
         xDT = [Global].Functions.Data.GetDataTable(sql, False)
         Do While xDT.Rows.Count <= 0
             Dim xChoose As New frmChooseContact
-            xChoose.OpenChooseFormWithSearch(xDT, "HiddenValue", 0, "Select Users to Receive Notification", False, False, "", "", False, True, False, "", "", "", "", Enums.eABookClassTypes.All, False, True, False, -1, "", False)
+            xChoose.OpenChooseFormWithSearch(xDT, "HiddenValue", 0, "Select Users to Receive Notification", False, False, "", "", False, True, False, "", "", "", "", Enums.eABookClassTypes.eNone, False, True, False, -1, "", False)
             If xDT.Rows.Count = 0 Then
                 Dim ret As MsgBoxResult
                 Dim msg As String

@@ -135,7 +135,7 @@ Public Class OutlookCategoriesForm
         SRBLOutlookCategories.SaveOutlookCategoriesMap(outlookMap)
         ' The option is stored as the text "Ignore" or "Prompt". LoadForm treats any other value
         ' as Ignore.
-        BLUserOptions.SaveUserOptions(CurrentUserID, FenriLio.Enums.eUserOptions.OutlookUnmappedCategoriesAction, CType(IIf(Me.optIgnore.Checked = True, "Ignore", "Prompt"), String))
+        BLUserOptions.SaveUserOptions(CurrentUserID, FenriLio.Enums.eUserOptions.eOutlookUnmappedCategoriesAction, CType(IIf(Me.optIgnore.Checked = True, "Ignore", "Prompt"), String))
 
         ' This is cleared only after both saves return, so Close will not ask again.
         Activate_Save = False
@@ -352,7 +352,7 @@ Public Class OutlookCategoriesForm
         Dim bloUserOptions As New SRBusinessLogic.SRBLUserOptions
 
         ' Anything other than "Prompt" selects Ignore, including a user with no stored option.
-        If bloUserOptions.GetUserOptions(CurrentUserID, FenriLio.Enums.eUserOptions.OutlookUnmappedCategoriesAction) = "Prompt" Then
+        If bloUserOptions.GetUserOptions(CurrentUserID, FenriLio.Enums.eUserOptions.eOutlookUnmappedCategoriesAction) = "Prompt" Then
             Me.optPromptForNewMap.Checked = True
         Else
             Me.optIgnore.Checked = True

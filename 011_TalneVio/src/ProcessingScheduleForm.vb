@@ -426,7 +426,7 @@ Public Class ProcessingScheduleForm
             If e.Column.Key = "Contact" Then
                 tempvalue = Trim(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(Me.gexProcSchedule, e.Column.Key))
                 If Not IsNumeric(tempvalue) And tempvalue <> "" Then
-                    contactname = TalneVio.Global.Functions.Contact.QuickAddContact(tempvalue, eABookClassTypes.Client, eABookEntityTypes.eIndividual)
+                    contactname = TalneVio.Global.Functions.Contact.QuickAddContact(tempvalue, eABookClassTypes.eNone, eABookEntityTypes.eIndividual)
                     RefreshContactList()
                     Me.gexProcSchedule.Refresh()
                     TalneVio.Global.Functions.GridEx.SetSelectedCellValue(Me.gexProcSchedule, e.Column.Key, contactname)

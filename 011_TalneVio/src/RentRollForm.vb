@@ -384,7 +384,7 @@ Public Class RentRollForm
             ' Non-numeric text is taken as a new contact name. The list is refreshed before the
             ' code is stored so that the grid has a display entry for that code.
             If Not IsNumeric(tenantinitialvalue) And Not tenantinitialvalue = "" Then ' it is a contact name...and probably doesn't exist
-                contactUniqueCode = Global.TalneVio.Global.Functions.Contact.QuickAddContact(tenantinitialvalue, FenriLio.Enums.eABookClassTypes.Tenant, FenriLio.Enums.eABookEntityTypes.Contact)
+                contactUniqueCode = Global.TalneVio.Global.Functions.Contact.QuickAddContact(tenantinitialvalue, FenriLio.Enums.eABookClassTypes.eTenant, FenriLio.Enums.eABookEntityTypes.eIndividual)
                 Me.RefreshContactList()
                 Global.TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexRentRoll, "Tenant", contactUniqueCode, True, False)
             End If

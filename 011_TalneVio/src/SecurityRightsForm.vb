@@ -879,7 +879,7 @@ Public Class SecurityRightsForm
         dtTeamMembers.Columns("Admin").ColumnName = "HiddenAdmin"
 
         Dim ChooseForm As New frmChooseContact
-        ChooseForm.OpenChooseFormWithSearch(dtTeamMembers, "HiddenUC", 0, "Team Members", True, False, "", "", False, False, False, "", "", strInusqry, Nothing, FenriLio.Enums.eABookClassTypes.ByUser, True, True, False, mTeamUC, "", False)
+        ChooseForm.OpenChooseFormWithSearch(dtTeamMembers, "HiddenUC", 0, "Team Members", True, False, "", "", False, False, False, "", "", strInusqry, Nothing, FenriLio.Enums.eABookClassTypes.eNone, True, True, False, mTeamUC, "", False)
         dtTeamMembers.Columns("HiddenAdmin").ColumnName = "Admin"
 
         gexTeamMembers.Refetch()

@@ -617,7 +617,7 @@ Public Class ToDoForm
 
         contactsPicker = New frmChooseContact
 
-        contactsPicker.OpenChooseFormWithSearch(Me.RelatedContactsTable, "Value", 0, "Choose Contact", False, False, "", "", False, False, False, "", "", "", "", eABookClassTypes.All, True, False, False, -1, "", False)
+        contactsPicker.OpenChooseFormWithSearch(Me.RelatedContactsTable, "Value", 0, "Choose Contact", False, False, "", "", False, False, False, "", "", "", "", eABookClassTypes.eNone, True, False, False, -1, "", False)
         contactsPicker.Dispose()
 
         mHasChanged = True

@@ -245,7 +245,7 @@ Partial Public Class TransFinanceDetailsControl
             s = Trim(CType(Me.cmbBank, SRCustomControls.SRUIComboBox).Text)
             If s <> "" Then
                 Dim i As Long
-                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eComp, FenriLio.Enums.eABookEntityTypes.eCompany)
+                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eLender, FenriLio.Enums.eABookEntityTypes.eCompany)
                 ' All contact combos are reloaded so the new contact is in the list before it is
                 ' selected by its new UC.
                 PopulateContactCombos()
@@ -385,7 +385,7 @@ Partial Public Class TransFinanceDetailsControl
             s = Trim(CType(Me.cmbBanker, SRCustomControls.SRUIComboBox).Text)
             If s <> "" Then
                 Dim i As Long
-                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eComp, FenriLio.Enums.eABookEntityTypes.eIndividual)
+                i = TalneVio.Global.Functions.Contact.QuickAddContact(s, FenriLio.Enums.eABookClassTypes.eLender, FenriLio.Enums.eABookEntityTypes.eIndividual)
                 Dim bankuc As String
                 bankuc = TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(cmbBank)
                 ' With no bank selected, Val gives 0 and the banker is added with no company link.

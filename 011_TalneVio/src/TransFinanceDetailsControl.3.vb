@@ -51,7 +51,7 @@ Partial Public Class TransFinanceDetailsControl
                 ' records.
                 objFaxABook = cABook.GetContactInfo(cmbBank.SelectedItem.Value)
 
-                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.AddressBook, objFaxABook)
+                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.eContactTable, objFaxABook)
             End If
 
 
@@ -82,7 +82,7 @@ Partial Public Class TransFinanceDetailsControl
 
                 objFaxABook = cABook.GetContactInfo(cmbBanker.SelectedItem.Value)
 
-                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.AddressBook, objFaxABook)
+                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.eContactTable, objFaxABook)
             End If
 
 
@@ -113,7 +113,7 @@ Partial Public Class TransFinanceDetailsControl
 
                 objFaxABook = cABook.GetContactInfo(cmbBroker.SelectedItem.Value)
 
-                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.AddressBook, objFaxABook)
+                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.eContactTable, objFaxABook)
             End If
 
         Catch ex As Exception
@@ -143,7 +143,7 @@ Partial Public Class TransFinanceDetailsControl
 
                 objFaxABook = cABook.GetContactInfo(cmbCoBroker.SelectedItem.Value)
 
-                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.AddressBook, objFaxABook)
+                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.eContactTable, objFaxABook)
             End If
 
         Catch ex As Exception
@@ -172,7 +172,7 @@ Partial Public Class TransFinanceDetailsControl
 
                 objFaxABook = cABook.GetContactInfo(cmbBorrower.SelectedItem.Value)
 
-                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.AddressBook, objFaxABook)
+                FaxCoverSheet.OpenToPrint(FenriLio.Enums.eTables.eContactTable, objFaxABook)
             End If
 
         Catch ex As Exception

@@ -296,7 +296,7 @@ Partial Public Class TransLeaseDetailsControl
 
                 Dim tenantuc As Long
                 'first thing... add the new contact to the contact list 
-                tenantuc = TalneVio.Global.Functions.Contact.QuickAddContact(tenant, eABookClassTypes.eCompany, eABookEntityTypes.eClient)
+                tenantuc = TalneVio.Global.Functions.Contact.QuickAddContact(tenant, eABookClassTypes.eTenant, eABookEntityTypes.eCompany)
                 'refresh the two combos
                 PopulateCombos()
                 'and now set the value of the return value

@@ -7,7 +7,7 @@ Namespace [Global].Functions
             Dim name As String
             If UniqueCode <> 0 Then
                 sql = "SELECT dbo.tblAddressBook.ABookFileAs AS FileAs FROM dbo.tblAddressBook WHERE ABookUniqueCode = " & UniqueCode
-                dt = ZallaLix.Data.GetDataTable(sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                 If dt.Rows.Count > 0 Then
                     ' A zero or unknown code leaves the name unset, so Nothing is returned rather
                     ' than an empty string.
@@ -24,7 +24,7 @@ Namespace [Global].Functions
             email = ""
             If Uniquecode <> 0 Then
                 Sql = "SELECT Email1, Email2, Email3  FROM dbo.tblAddressBook WHERE ABookUniqueCode = " & Uniquecode
-                dt = ZallaLix.Data.GetDataTable(Sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(Sql, False)
                 If dt.Rows.Count > 0 Then
                     ' Returns the first non-empty of Email1 to Email3. Appending "" turns database
                     ' nulls into empty strings.
@@ -48,7 +48,7 @@ Namespace [Global].Functions
             If Uniquecode <> 0 Then
                 ' The main phone is chosen by the database function, not here.
                 sql = "SELECT dbo.udf_GetMainPhone(ABookUniqueCode) AS MainPhone FROM dbo.tblAddressBook WHERE ABookUniqueCode = " & Uniquecode
-                dt = ZallaLix.Data.GetDataTable(sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                 If dt.Rows.Count > 0 Then
                     phone = dt.Rows(0)("MainPhone") & ""
                 End If
@@ -84,7 +84,7 @@ Namespace [Global].Functions
                 ' The trailing space puts a gap before the address, giving entries shaped like
                 ' "First Last <address>".
                 sql = "SELECT dbo.tblAddressBook.ABookFirstName + ' ' + dbo.tblAddressBook.ABookLastName + ' ' AS FileAs, Email1, Email2, Email3 FROM dbo.tblAddressBook WHERE ABookUniqueCode IN(" & safecodes & ")"
-                dt = ZallaLix.Data.GetDataTable(sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                 If dt.Rows.Count > 0 Then
                     For i = 0 To dt.Rows.Count - 1
                         tmp = ""
@@ -138,7 +138,7 @@ Namespace [Global].Functions
             Dim i As Integer
 
             sql = "usp_GetDefaultEntryTypeOnClassType " & ClassTypeUC
-            dt = ZallaLix.Data.GetDataTable(sql, False)
+            dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
             If dt.Rows.Count > 0 Then
                 entrytype = dt.Rows(0)("EntryType") & ""
             End If
@@ -147,10 +147,10 @@ Namespace [Global].Functions
             ' class.
             If entrytype = "" Then
                 sql = "SELECT * FROM tblABookEntryType WHERE ABookClassTypeUC_FK=" & ClassTypeUC
-                dt = ZallaLix.Data.GetDataTable(sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                 If dt.Rows.Count > 0 Then
                     ' there are entry types attached to this class type that aren't setup as defaults... just pick the first one
-                    ZallaLix.Data.ExecuteSql("UPDATE tblABookEntryType SET ABookClassDefault=1 WHERE ABookEntryTypeUC='" & FenriLio.Functions.SQLFormat.Apostrophe(dt.Rows(0)("ABookEntryTypeUC")) & "'")
+                    TalneVio.Global.Functions.Data.ExecuteSql("UPDATE tblABookEntryType SET ABookClassDefault=1 WHERE ABookEntryTypeUC='" & FenriLio.Functions.SQLFormat.Apostrophe(dt.Rows(0)("ABookEntryTypeUC")) & "'")
                     entrytype = dt.Rows(0)("ABookEntryTypeUC") & ""
 
                 Else
@@ -160,7 +160,7 @@ Namespace [Global].Functions
                     i = 1
                     Do
                         sql = "SELECT * FROM tblABookEntryType WHERE ABookEntryTypeUC='" & FenriLio.Functions.SQLFormat.Apostrophe(preventinfiniteloop) & "'"
-                        dt = ZallaLix.Data.GetDataTable(sql, False)
+                        dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                         If dt.Rows.Count = 0 Then
                             Exit Do
                         Else
@@ -173,7 +173,7 @@ Namespace [Global].Functions
                         End If
                     Loop
                     ' at this point we have a unique entrytypeuc (preventinfiniteloop)
-                    ZallaLix.Data.ExecuteSql("INSERT INTO tblABookEntryType(ABookEntryTypeUC, ABookEntryTypeDescription, ABookClassTypeUC_FK, ABookClassDefault) VALUES('" & FenriLio.Functions.SQLFormat.Apostrophe(preventinfiniteloop) & "', '" & classname & "', " & ClassTypeUC & ", 1)")
+                    TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblABookEntryType(ABookEntryTypeUC, ABookEntryTypeDescription, ABookClassTypeUC_FK, ABookClassDefault) VALUES('" & FenriLio.Functions.SQLFormat.Apostrophe(preventinfiniteloop) & "', '" & classname & "', " & ClassTypeUC & ", 1)")
                     entrytype = preventinfiniteloop
 
                 End If
@@ -193,7 +193,7 @@ Namespace [Global].Functions
             ' would otherwise appear once per link.
             sql = "SELECT DISTINCT tblAddressBook.ABookUniqueCode AS Value, tblAddressBook.ABookFileAs AS Display FROM tblAddressBook INNER JOIN tblABookEntryTypeDetail ON tblAddressBook.ABookUniqueCode = tblABookEntryTypeDetail.ABookUniqueCode_FK INNER JOIN tblABookEntryType ON tblABookEntryTypeDetail.ABookEntryTypeUC_FK = tblABookEntryType.ABookEntryTypeUC WHERE tblABookEntryType.ABookClassTypeUC_FK = " & classtypeuc
 
-            Return ZallaLix.Data.GetDataTable(sql, False)
+            Return TalneVio.Global.Functions.Data.GetDataTable(sql, False)
         End Function
 
         Public Shared Function IsClassTypeAmongEntryTypes(ByVal entrytypelist As String, ByVal classtypeuc As FenriLio.Enums.eABookClassTypes) As Boolean
@@ -205,7 +205,7 @@ Namespace [Global].Functions
                 ' Each comma-separated key is quoted separately, so "A,B" becomes IN('A','B').
                 ' Apostrophes are escaped before the split.
                 sql = "SELECT * FROM tblABookEntryType WHERE ABookEntryTypeUC IN('" & Replace(FenriLio.Functions.SQLFormat.Apostrophe(entrytypelist), ",", "','") & "') AND tblABookEntryType.ABookClassTypeUC_FK = " & classtypeuc
-                dt = ZallaLix.Data.GetDataTable(sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
                 If dt.Rows.Count > 0 Then
                     Return True
                 Else
@@ -462,7 +462,7 @@ Namespace [Global].Functions
             entitytype = 0
             If Uniquecode <> 0 Then
                 Sql = "SELECT ABookEntityTypeUC_FK As EntityType FROM dbo.tblAddressBook WHERE ABookUniqueCode = " & Uniquecode
-                dt = ZallaLix.Data.GetDataTable(Sql, False)
+                dt = TalneVio.Global.Functions.Data.GetDataTable(Sql, False)
                 If dt.Rows.Count > 0 Then
                     entitytype = CInt(dt.Rows(0)("EntityType") & "")
                 End If
