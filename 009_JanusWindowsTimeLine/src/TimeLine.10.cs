@@ -70,8 +70,8 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void ae()
 		{
-			FocusZone zone = a( focusZone );
-			b( zone );
+			FocusZone zone = GetNextZone( focusZone );
+			FocusZone = zone;
 			if ( zone == FocusZone.MiddleTierScale )
 			{
 				mouseIsDown = false;
@@ -108,7 +108,7 @@ namespace Janus.Windows.TimeLine
 
 						if ( row == null )
 						{
-							b( null, firstDate, topRow.NodeIndex, -1 );
+							FindNextItem( null, firstDate, topRow.NodeIndex, -1 );
 							return;
 						}
 
@@ -127,7 +127,7 @@ namespace Janus.Windows.TimeLine
 				}
 				else if ( topRow != null )
 				{
-					b( null, firstDate, topRow.NodeIndex, -1 );
+					FindNextItem( null, firstDate, topRow.NodeIndex, -1 );
 				}
 			}
 			else if ( zone == FocusZone.BottomTierScale )
@@ -690,7 +690,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			Point pt = PointToClient( Cursor.Position );
-			RowInfo row = this.a( pt.X, pt.Y );
+			RowInfo row = this.GetAreaAt( pt.X, pt.Y );
 
 			if ( row != null )
 			{

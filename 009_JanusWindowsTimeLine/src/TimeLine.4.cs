@@ -106,7 +106,7 @@ namespace Janus.Windows.TimeLine
 
                 // Focus moves to the items area and any open editor target is dropped even when
                 // the value is null.
-                this.SetFocusZone(FocusZone.Items);
+                this.FocusZone = FocusZone.Items;
                 visibleEditorItem = null;
                 focusedItem = value;
                 if (value != null)
@@ -518,11 +518,11 @@ namespace Janus.Windows.TimeLine
         public void SaveItems(Stream stream)
         {
             // The flag is false only while the write runs and is set back to true afterwards.
-            tempSerializing = false;
+            serializeFullLayout = false;
             PropertyValue data = new PropertyValue(PropNames.TimeLine, this);
             JanusLayoutWriter jlw = new JanusLayoutWriter(data, true);
             jlw.FillStream(stream);
-            tempSerializing = true;
+            serializeFullLayout = true;
         }
 
         /// <summary>
@@ -543,14 +543,14 @@ namespace Janus.Windows.TimeLine
         public void LoadItems(Stream stream, bool overwriteFields)
         {
             tempLoad = true;
-            tempDeSerializing = false;
-            ownsFields = overwriteFields;
+            deserializeFullLayout = false;
+            deserializeFields = overwriteFields;
             // Unbinding first keeps bound rows from mixing with the items being loaded.
             DataSource = null;
 
             // With overwriteFields false the existing fields stay and the stream's items are read
             // against them.
-            if (ownsFields)
+            if (deserializeFields)
                 this.fields.Clear();
 
             JanusLayoutReader jlr = JanusLayoutReader.FromStream(stream);
@@ -563,7 +563,7 @@ namespace Janus.Windows.TimeLine
             this.ResetGroupTotalsSchema();
             Invalidate();
             OnItemsLoaded(EventArgs.Empty);
-            tempDeSerializing = true;
+            deserializeFullLayout = true;
             tempLoad = false;
         }
 

@@ -52,8 +52,8 @@ namespace Janus.Windows.TimeLine
         private TimeLineLayout previousLayout;
         private TimeLineLayout defaultLayout;
         private TimeLineLayoutCollection layouts;
-        private bool serializeFullLayout;
-        private bool deserializeFullLayout;
+        private bool serializeFullLayout = true;
+        private bool deserializeFullLayout = true;
         private bool layoutLoading;
         private bool deserializeFields;
         private ItemSizeMode itemSizeMode;
@@ -267,10 +267,7 @@ namespace Janus.Windows.TimeLine
         private TimeLineField itemsImageField;
         private bool needToFillData;
         private bool needToInitialize;
-        private bool tempSerializing;
-        private bool tempDeSerializing;
         private bool tempLoad;
-        private bool ownsFields;
         private int visibleMinColumnWidth;
         private int horizontalScrollValue = -1;
         private float tempHTierWidth;
@@ -527,7 +524,7 @@ namespace Janus.Windows.TimeLine
         {
             if (deserializeFullLayout)
             {
-                this.a(info, 0);
+                this.LoadLayoutProperties(info, PersistenceMode.None);
             }
             else
             {
@@ -543,8 +540,8 @@ namespace Janus.Windows.TimeLine
                         pvFields.DeserializeObject(fields);
                 }
 
-                w();
-                this.a(null, new BindingMemberInfo(global::b.a("")), false);
+                StopRowGeneration();
+                this.SetDataBinding(null, new BindingMemberInfo(global::b.a("")), false);
 
                 PropertyValue pvItems = info[global::b.a("ᒲᓝᓎᓖᓜ")];
                 // layoutItems always starts from a fresh collection, so items from an earlier load
@@ -750,7 +747,7 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                return this.ag();
+                return this.ImageListToUse;
             }
         }
 
@@ -1031,7 +1028,7 @@ namespace Janus.Windows.TimeLine
 
         void JNSAC.OnDropListHide(bool cancel)
         {
-            this.a(cancel);
+            this.DropDownCalendar_CloseUp(cancel);
         }
 
         #endregion
@@ -1105,7 +1102,7 @@ namespace Janus.Windows.TimeLine
             // With an item focused but no row, the row is looked up from the top-left corner of
             // the item's bounds. If none is found, no key is handled.
             if (this.focusedRow == null && this.focusedItem != null)
-                this.focusedRow = a(focusedItem.proposedLayoutRectangle.Location.X, focusedItem.proposedLayoutRectangle.Location.Y);
+                this.focusedRow = GetAreaAt((int)focusedItem.proposedLayoutRectangle.Location.X, (int)focusedItem.proposedLayoutRectangle.Location.Y);
 
             if (this.focusedRow == null)
                 return;
@@ -1189,8 +1186,8 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.a(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
-                            this.focusedItem.d());
+                        this.FindPreviousItem(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
+                            this.focusedItem.Lane);
                     }
                     break;
 
@@ -1207,11 +1204,11 @@ namespace Janus.Windows.TimeLine
                         }
                         else
                         {
-                            // On an expanded group whose ItemGroup.a().a() is null, Right calls b
+                            // On an expanded group whose children are not grouped further, Right calls FindNextItem
                             // with firstDate and -1, -1, and focus does not move to another group.
-                            if (this.focusedRow.Node.a().a() == null)
+                            if (this.focusedRow.Node.Children.Group == null)
                             {
-                                this.b(this.focusedRow, this.firstDate,
+                                this.FindNextItem(this.focusedRow, this.firstDate,
                                     -1, -1);
                                 break;
                             }
@@ -1240,8 +1237,8 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.b(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
-                            this.focusedItem.d());
+                        this.FindNextItem(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
+                            this.focusedItem.Lane);
                     }
                     break;
 
@@ -1332,7 +1329,7 @@ namespace Janus.Windows.TimeLine
 
             // In the Items zone with a focused row or item, every key goes to ProcessItemsKey, and
             // the tier-range movement below is skipped.
-            if (aj() == FocusZone.Items)
+            if (FocusZone == FocusZone.Items)
             {
                 if (this.focusedRow != null || this.focusedItem != null)
                 {
@@ -1438,19 +1435,19 @@ namespace Janus.Windows.TimeLine
             {
                 // In-place editing starts only with exactly one selection, and only when that
                 // selection is an item rather than another kind of selected element. editingItem
-                // is set and ak runs even when editing is not allowed.
+                // is set and ClearMouseDownTimer runs even when editing is not allowed.
                 if (this.selectedItems.Count == 1 && selectedItems[0].ItemType == ItemType.TimeLineItem)
                 {
                     editingItem = selectedItems[0].Item;
-                    this.ak();
+                    this.ClearMouseDownTimer();
 
-                    if (AllowEdit && this.t(this.editingItem))
+                    if (AllowEdit && this.CanEditItem(this.editingItem))
                     {
                         this.itemEditor = new InPlaceCellEditControl(this, this.editingItem, this.useDefaultMenu);
                         this.Controls.Add(itemEditor);
 
-                        Rectangle rect = this.editingItem.proposedLayoutRectangle;
-                        rect = RectangleHelper.a(rect);
+                        RectangleF itemBounds = this.editingItem.proposedLayoutRectangle;
+                        Rectangle rect = Utilities.ToRectangle(itemBounds);
                         // The editor is clipped to the client area. Example: a left gutter of 50
                         // and an item starting at 20 give a delta of 30, so the width shrinks by
                         // 30 and X becomes 50. showLeftBorder and showRightBorder record which edge was cut.
