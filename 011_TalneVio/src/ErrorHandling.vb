@@ -246,8 +246,8 @@ Public Class ErrorHandling
                 Dim ext As String
                 ' The base name and extension always come from the fixed log name, so archives sit
                 ' beside the live log in the Logs folder.
-                PartOfName = Document.GetDocumentNameWOExtFromPath(CStr("SRErrLog.log"))
-                ext = Document.GetFileExtension(CStr("SRErrLog.log"))
+                PartOfName = FenriLio.Functions.Document.GetDocumentNameWOExtFromPath(CStr("SRErrLog.log"))
+                ext = FenriLio.Functions.Document.GetFileExtension(CStr("SRErrLog.log"))
                 Dim NewLoggingDate As String
                 ' The "M-d-yyyy" format keeps slashes out of the archive name, since they are not
                 ' allowed in file names.
@@ -257,11 +257,11 @@ Public Class ErrorHandling
                 ' overwritten.
                 Do
                     LoggingFileName = locations.Logs & "\" & PartOfName & "-Until" & NewLoggingDate & IIf(append = 0, "", "-" & append) & "." & ext
-                    If Document.FileExists(LoggingFileName) Then append = append + 1 Else Exit Do
+                    If FenriLio.Functions.Document.FileExists(LoggingFileName) Then append = append + 1 Else Exit Do
                 Loop
                 ' After the rename, the live log name is free, and the entry below is written to
                 ' LoggingFile under its original name.
-                Document.RenameFile(LoggingFile, LoggingFileName, False)
+                FenriLio.Functions.Document.RenameFile(LoggingFile, LoggingFileName, False)
             End If
 
             'now log the current error

@@ -149,7 +149,7 @@ Public Class ToDoForm
 
         ' Asks for the users of item -1 so the table exists with the HiddenUC and UserName columns
         ' that SaveToDo joins, even before any user is chosen.
-        RelatedUsersDataTable = GetDataTable(sql, False)
+        RelatedUsersDataTable = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
 
         ' Setting the combos and pickers above fired the change handlers. Clearing the flag lets
         ' an untouched new item close without a save prompt.
@@ -264,7 +264,7 @@ Public Class ToDoForm
                " US.ABookUniqueCode_FK = AB.ABookUniquecode " & _
                " WHERE ToDoItemUC_FK  = " & ToDoObject.ToDoItemUC
 
-            RelatedUsersDataTable = GetDataTable(sql, False)
+            RelatedUsersDataTable = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
 
         Else
             ' RelatedContacts fill
@@ -286,7 +286,7 @@ Public Class ToDoForm
                " US.ABookUniqueCode_FK = AB.ABookUniquecode " & _
                " WHERE ToDoItemUC_FK  = -1"
 
-            RelatedUsersDataTable = GetDataTable(sql, False)
+            RelatedUsersDataTable = TalneVio.Global.Functions.Data.GetDataTable(sql, False)
 
         End If
 

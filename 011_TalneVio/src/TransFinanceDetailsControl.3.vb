@@ -548,17 +548,17 @@ Partial Public Class TransFinanceDetailsControl
 
         ' Fields that are blank or non-numeric give Val = 0 and skip their check. Checks stop at
         ' the first field above 214748.3647, so only one message shows per attempt.
-        If Val(txtSpreadRate.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtSpreadRate.Text, True, 4), Double) > 214748.3647 Then
+        If Val(txtSpreadRate.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtSpreadRate.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("spread rate", True)
-        ElseIf Val(txtIndexRate.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtIndexRate.Text, True, 4), Double) > 214748.3647 Then
+        ElseIf Val(txtIndexRate.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtIndexRate.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("index rate", True)
-        ElseIf Val(txtPrePaymentLockout.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtPrePaymentLockout.Text, True, 4), Double) > 214748.3647 Then
+        ElseIf Val(txtPrePaymentLockout.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtPrePaymentLockout.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("pre-payment lockout amount", True)
-        ElseIf Val(txtLoanToValue.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtLoanToValue.Text, True, 4), Double) > 214748.3647 Then
+        ElseIf Val(txtLoanToValue.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtLoanToValue.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("loan-to-value", True)
-        ElseIf Val(txtFloorRate.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtFloorRate.Text, True, 4), Double) > 214748.3647 Then
+        ElseIf Val(txtFloorRate.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtFloorRate.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("floor rate", True)
-        ElseIf Val(txtCapRate.Text) <> 0 AndAlso CType(GlobalFunctions.SqlFormatNumberValue(txtCapRate.Text, True, 4), Double) > 214748.3647 Then
+        ElseIf Val(txtCapRate.Text) <> 0 AndAlso CType(ZallaLix.GlobalFunctions.SqlFormatNumberValue(txtCapRate.Text, True, 4), Double) > 214748.3647 Then
             ErrMsg("cap rate", True)
         Else
             ' Every failing branch falls through to End Function, which returns False, the default

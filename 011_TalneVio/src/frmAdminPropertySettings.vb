@@ -6,7 +6,7 @@ Imports SRCustomControls
 Imports TalneVio.Global
 
 ''' <summary>
-''' Dialog that edits the two property settings held in PublicVariables.AdminSettings.
+''' Dialog that edits the two property settings held in ZallaLix.Global.PublicVariables.AdminSettings.
 ''' </summary>
 Public Class frmAdminPropertySettings
 
@@ -37,13 +37,13 @@ Public Class frmAdminPropertySettings
         'controls.  These settings are then resubmitted to the database
         'only if the user clicks the save button
 
-        If CBool(PublicVariables.AdminSettings.PropertySettings.PropertyUnitsVisibleOnMainScreen) = True Then
+        If CBool(ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.PropertyUnitsVisibleOnMainScreen) = True Then
             optYesUnits.Checked = True
         Else
             optNoUnits.Checked = True
         End If
 
-        If CBool(PublicVariables.AdminSettings.PropertySettings.AddRentRollTenantToAddressBook) = True Then
+        If CBool(ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.AddRentRollTenantToAddressBook) = True Then
             optYesAddTenant.Checked = True
         Else
             optNoAddTenant.Checked = True
@@ -76,12 +76,12 @@ Public Class frmAdminPropertySettings
         'object is passed to the saving function to store in the DB
         Dim saved As Boolean
 
-        FillPropertySettingsObject(PublicVariables.AdminSettings.PropertySettings)
+        FillPropertySettingsObject(ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings)
 
         'Caution: This should be called after FillObject
 
         'Store Back in the Object for later retrieval
-        saved = PublicVariables.AdminSettings.PropertySettings.SaveSettingsToDb()
+        saved = ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.SaveSettingsToDb()
 
         cmdSave.Enabled = False
         Return saved

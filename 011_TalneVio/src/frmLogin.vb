@@ -102,7 +102,7 @@ Public Class frmLogin
         Dim mysession As String
         Dim hostname As String
 
-        If an_sr.GetLicenseSchema = Enums.eLicenseSchema.ByHost Then
+        If an_sr.GetLicenseSchema = FenriLio.Enums.eLicenseSchema.ePerSeat Then
             ' Check that max number of logins isn't exceded
             If an_sr.GetNumberLoggedOn >= an_sr.GetNumberLicenses() Then
                 MsgBoxes.StandardError("The maximum number of logins permitted by your license agreement has been reached." & ControlChars.CrLf & _
@@ -129,7 +129,7 @@ Public Class frmLogin
                     Return False
                 End If
             End If
-        ElseIf an_sr.GetLicenseSchema = Enums.eLicenseSchema.ByUser Then
+        ElseIf an_sr.GetLicenseSchema = FenriLio.Enums.eLicenseSchema.eNamed Then
             CanLogIn = True
 
             ' Check if this user is already logged in

@@ -79,9 +79,9 @@ Partial Public Class TransBidDetailsControl
         BidDocControl.RefreshGridEx()
 
         'does the user have access to see this commission
-        bdoesUserUCOwnThisCommission = mCommissions.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, Functions.Deals.GetGeneralDealFromSpecificDeal(pBrokerageUC, FenriLio.Enums.eDealTypes.eBrokerageDeal), Enums.eTables.eBidTable, pUniqueCode, CStr(Functions.User.GetUCsForAssortedLists(ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, False, True, True)))
+        bdoesUserUCOwnThisCommission = mCommissions.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, Functions.Deals.GetGeneralDealFromSpecificDeal(pBrokerageUC, FenriLio.Enums.eDealTypes.eBrokerageDeal), FenriLio.Enums.eTables.eBidTable, pUniqueCode, CStr(Functions.User.GetUCsForAssortedLists(ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, False, True, True)))
         If bdoesUserUCOwnThisCommission = True Then
-            CommishControl.FillCommissionControl(Enums.eTables.eBidTable, pUniqueCode)
+            CommishControl.FillCommissionControl(FenriLio.Enums.eTables.eBidTable, pUniqueCode)
             ' Item 5 is CommissionTab, the sixth page in the designer's AddRange order. It is
             ' shown only to users allowed to view this commission.
             tabBid.TabPages.Item(5).TabVisible = True
@@ -695,7 +695,7 @@ Partial Public Class TransBidDetailsControl
         mNote = mNoteObj.GetNote(CType(NoteUC, Long))
         mNote.Note = txtNotes.Text
         mNote.NoteRecordUC_FK = mUniqueCode
-        mNote.NoteTableUC_FK = Enums.eTables.eBidTable
+        mNote.NoteTableUC_FK = FenriLio.Enums.eTables.eBidTable
 
         Return mNote
     End Function
@@ -838,7 +838,7 @@ Partial Public Class TransBidDetailsControl
 
     Private Sub RefreshCustomAttributes()
 
-        fvCustomAttributes.SetupNewControl(Enums.eTables.eBidTable, _
+        fvCustomAttributes.SetupNewControl(FenriLio.Enums.eTables.eBidTable, _
                                         mUniqueCode, _
                                         Split("", " ", -1, CompareMethod.Binary), _
                                         mDealBrokerageBid.CustomAttributeCollection)
