@@ -68,20 +68,32 @@ namespace Janus.Windows.TimeLine
             // left by Reset.
             Font = (Font)JanusLayoutReader.GetPropertyValue(reader, PropNames.Font, typeof(Font), Font);
 
-            // The visual builder and watermark are reset before reading so that entries absent
+            // The visual style areas and watermark are reset before reading so that entries absent
             // from the reader fall back to defaults.
-            visualBuilder.Reset();
-            reader.DeserializeObject(PropNames.VisualBuilder, visualBuilder);
+            VisualStyleAreas.Reset();
+            reader.DeserializeObject(PropNames.VisualBuilder, VisualStyleAreas);
 
             ResetWatermarkImage();
             reader.DeserializeObject(PropNames.WatermarkImage, watermarkImage);
 
-            reader.DeserializeObject(PropNames.HierarchicalResourceViewStyle, hierarchicalResourceViewStyle);
+            reader.DeserializeObject(PropNames.HierarchicalResourceViewStyle, VisualStyleAreas);
 
             VisualStyle = (VisualStyle)JanusLayoutReader.GetPropertyValue(reader, PropNames.VisualStyle, typeof(VisualStyle), VisualStyle.Standard);
 
             // Raised only after every property above has been read.
-            OnDeserialize();
+            InvalidateLayout();
+        }
+
+        /// <summary>
+        /// Reads the item section stored under key, if there is one, into the layout items.
+        /// </summary>
+        private void DeserializeItems(JanusLayoutReader reader, string key)
+        {
+            PropertyValue section = reader[key];
+            if (section != null)
+            {
+                section.DeserializeObject(layoutItems);
+            }
         }
 
         [DefaultValue(null)]
@@ -112,7 +124,7 @@ namespace Janus.Windows.TimeLine
                 if (value != null)
                 {
                     this.EnsureVisible(value);
-                    OnCurrentItemChanged(value);
+                    Invalidate(Utilities.ToRectangle(value.proposedLayoutRectangle));
                 }
                 // The hit test runs only after this repaint. ItemRect's location is cast to int
                 // for HitTest.
@@ -178,7 +190,7 @@ namespace Janus.Windows.TimeLine
                         return;
 
                     UpdateLayout();
-                    ResetGroupTotalsSchema();
+                    InitializeValueLists();
                 }
             }
         }
@@ -188,7 +200,7 @@ namespace Janus.Windows.TimeLine
             this.previousLayout = currentLayout;
             TimeLineLayout tempLayout = null;
             if (currentLayout != null)
-                tempLayout = currentLayout.GetLayoutTempData();
+                tempLayout = currentLayout.GetInheritedLayout();
             // With no layout, or an empty layout string, the control is reset to an empty state
             // and unbound from its data source.
             if (tempLayout == null || tempLayout.LayoutString == string.Empty)
@@ -233,7 +245,7 @@ namespace Janus.Windows.TimeLine
                                                     "Reload the layout with allowEdit = true.");
             }
 
-            TimeLineLayout tempLayout = layout.GetLayoutTempData();
+            TimeLineLayout tempLayout = layout.GetInheritedLayout();
             JanusLayoutReader reader = JanusLayoutReader.FromLayout(tempLayout);
             PropertyValue data = reader[PropNames.TimeLine];
             // A layout without a TimeLine entry changes nothing. Otherwise the control keeps its
@@ -482,7 +494,7 @@ namespace Janus.Windows.TimeLine
                 // The first layout that allows editing becomes current and loads itself. If there
                 // is none, CurrentLayout is already null, so the setter does nothing and
                 // OnLayoutLoad has to be raised here directly.
-                TimeLineLayout l = this.layouts.GetFirstAllowEditLayout();
+                TimeLineLayout l = this.layouts.ValidationLayout();
                 if (l != null)
                 {
                     this.CurrentLayout = l;
@@ -560,7 +572,7 @@ namespace Janus.Windows.TimeLine
                 data.DeserializeObject(this);
             }
             // Group totals are rebuilt only after the items and fields are in place.
-            this.ResetGroupTotalsSchema();
+            this.InitializeValueLists();
             Invalidate();
             OnItemsLoaded(EventArgs.Empty);
             deserializeFullLayout = true;
@@ -586,8 +598,8 @@ namespace Janus.Windows.TimeLine
                     itemSizeMode = value;
                     // Item references are invalidated before the sizes are recomputed with the new
                     // mode.
-                    InvalidateItemReferences();
-                    AdjustItemsSize();
+                    InvalidateItems();
+                    RebuildRows();
                 }
             }
         }
@@ -635,7 +647,7 @@ namespace Janus.Windows.TimeLine
             sf.FormatFlags |= StringFormatFlags.NoWrap;
 
             string s = string.Empty;
-            string defaultFormat = GetRealActiveFormat();
+            string defaultFormat = BottomTier.CustomFormat;
             float width = 0;
             int maxDayOfWeek = 1;
             int maxMonth = 1;
@@ -709,13 +721,13 @@ namespace Janus.Windows.TimeLine
             // With week numbers shown on a weekly bottom tier, the week label plus one placeholder
             // character is added to the sample so the column also fits that prefix.
             if (showWeekNumbers && BottomTier.Interval == TimeLineInterval.Week)
-                check = weekNumberString + "x" + check;
+                check = weekText + "x" + check;
 
             // Example: a measured width of 60.3 gives (int)64.3 = 64, plus 64 / 10 = 6 gives 70,
             // and a scale factor of 150 gives 70 * 150 / 100 = 105.
             this.visibleMinColumnWidth = (int)(g.MeasureString(check, BottomTier.Font, 0, sf).Width + 4);
             this.visibleMinColumnWidth += visibleMinColumnWidth / 10; // we add 10% more
-            this.visibleMinColumnWidth = (int)((visibleMinColumnWidth * visibleGlobalColumnScaleFactor) / 100);
+            this.visibleMinColumnWidth = (int)((visibleMinColumnWidth * intervalSize) / 100);
 
             sf.Dispose();
             sf = null;

@@ -56,6 +56,19 @@ namespace Janus.Windows.TimeLine
         private bool deserializeFullLayout = true;
         private bool layoutLoading;
         private bool deserializeFields;
+        // Values the layout reader in TimeLine.4 (Deserialize) reads and keeps.
+        private int currentGroundAlphaValue;
+        private AlphaMode currentGroundFilterMode;
+        private AlphaMode defaultGroundFilterMode;
+        private float defaultAlphaValue;
+        private AlphaMode groundFilterMode;
+        private int immediateUpdateItemsOnFilter;
+        private Appearance itemsAppearance;
+        private int itemHeightDefaultValue;
+        private Color emptyBackGround;
+        private bool themedAreas;
+        // The area HitTest gives for the current item's corner; null while there is none.
+        private object visibleEditorItem;
         private ItemSizeMode itemSizeMode;
         private bool rowsDirty;
         private BindingMemberInfo dataMember;

@@ -27,6 +27,13 @@ namespace Janus.Windows.TimeLine
 		private object dataSource;
 		private TimeLineLayoutCollection childLayouts;
 		private bool isLayoutDirty = false;
+		private bool allowEdit = true;
+		/// <summary>
+		/// Names of the item sections a layout holds besides the plain item list: the items the
+		/// filter reads from and the items it let through.
+		/// </summary>
+		internal const string FilterSourceItemsKey = "FilterSourceItems";
+		internal const string FilteredItemsKey = "FilteredItems";
 		private string dataMember = "";
 		private string description = "";
 		private JanusLayoutReferenceCollection layoutReferences;
@@ -277,6 +284,16 @@ namespace Janus.Windows.TimeLine
 		/// from its parents.
 		/// </summary>
 		/// <returns>The inherited layout.</returns>
+		/// <summary>
+		/// False once the layout was replaced as the current layout; such a layout cannot be made
+		/// current or loaded again until it is reloaded.
+		/// </summary>
+		internal bool AllowEdit
+		{
+			get { return this.allowEdit; }
+			set { this.allowEdit = value; }
+		}
+
 		internal TimeLineLayout GetInheritedLayout()
 		{
 			// Merging recurses up to the root. A layout with no parent is returned as itself, not

@@ -82,6 +82,19 @@ namespace Janus.Windows.TimeLine
         private VisualStyle dropDownCalendarStyle = VisualStyle.Default;
         private VisualStyle borderStyle = VisualStyle.Default;
 
+        /// <summary>
+        /// Puts every area back to the Default style.
+        /// </summary>
+        internal void Reset()
+        {
+            groupRows = VisualStyle.Default;
+            rowHeader = VisualStyle.Default;
+            uperTierScaleStyle = VisualStyle.Default;
+            lowerScaleStyle = VisualStyle.Default;
+            dropDownCalendarStyle = VisualStyle.Default;
+            borderStyle = VisualStyle.Default;
+        }
+
         internal TimeLineVisualStyleAreas(ScrollableBase owner)
         {
             _owner = owner;
