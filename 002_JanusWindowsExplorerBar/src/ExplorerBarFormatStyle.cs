@@ -1674,11 +1674,19 @@ namespace Janus.Windows.ExplorerBar
         }
 
         /// <summary>
-        /// None of the features the shared list names is reported as supported. The image and
-        /// alignment members of this interface return fixed values and ignore any value set on them.
+        /// Only these features are reported as supported. The image and alignment members of this
+        /// interface return fixed values and ignore any value set on them.
         /// </summary>
         bool IJanusFormatStyle.Supports(FormatStyleSupportedFeature feature)
         {
+            switch (feature)
+            {
+                case FormatStyleSupportedFeature.AlphaMode:
+                case FormatStyleSupportedFeature.BackColorGradient:
+                case FormatStyleSupportedFeature.BackGround:
+                case FormatStyleSupportedFeature.ImageAndTextAlignment:
+                    return true;
+            }
             return false;
         }
 

@@ -46,7 +46,12 @@ namespace Janus.Windows.Common
         // The feature Schedule's format style (001) answers for in its Supports.
         BackColorAlpha,
         // The feature TimeLine's format style (009) answers for in its Supports.
-        Visual
+        Visual,
+        // The features ExplorerBar's format style (002) answers for in its Supports.
+        AlphaMode,
+        BackColorGradient,
+        BackGround,
+        ImageAndTextAlignment
 	}
 
 	/// <summary>
