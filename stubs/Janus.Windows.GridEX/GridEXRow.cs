@@ -15,7 +15,8 @@ namespace Janus.Windows.GridEX
         internal readonly GridEX grid;
         internal Dictionary<string, object> pending; // values typed into the new-record row
         internal bool formatted; // FormattingRow has been raised for the row as it now stands
-        internal string GroupCaption = "";
+        /// <summary>For a group header row, the caption it shows (column caption and value).</summary>
+        public string GroupCaption { get; internal set; } = "";
         internal GridEXRow(GridEX grid, RowType type, object dataRow)
         {
             this.grid = grid; RowType = type; DataRow = dataRow; Cells = new GridEXCellCollection(this);
