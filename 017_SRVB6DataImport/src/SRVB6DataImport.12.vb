@@ -158,7 +158,7 @@ Partial Public Class SRVB6DataImport
     ''' <summary>
     ''' Returns only the first column of the first row. With no rows the result is Nothing.
     ''' </summary>
-    Private Function SqlGetDuplicateUCMSDE(ByVal sql As String) As String
+    Private Function SqlGetDuplicateUCMSDE(ByVal sql As String, ByVal ParamArray values() As Object) As String
         '**********************************************************
         'Description: gets duplicate users unique code
         'Parameters: sql - the search criteria
@@ -171,6 +171,10 @@ Partial Public Class SRVB6DataImport
         'Set the sql
         sqlb.SQL = sql
         sqlb.InitializeCommand()
+        ' values are the sql's parameters @p0, @p1, ...
+        For v As Integer = 0 To values.Length - 1
+            sqlb.Command.Parameters.AddWithValue("@p" & v, values(v))
+        Next
 
         'Execute to check duplicates
         dt = sqlb.GetDataTable()

@@ -142,13 +142,10 @@ Partial Public Class SRVB6DataImport
       RaiseEvent ProcessingImportSet(count, totalcount, "Importing Contact " & count & " of " & totalcount)
 
       sql = "SELECT ABookUniqueCode FROM tblAddressBook" & _
-      " WHERE Coalesce(AbookSalutation, '')='" & Apostrophe(dt.Rows(i).Item("Salutation") & "") & _
-      "' AND Coalesce(AbookFirstName, '')='" & Apostrophe(dt.Rows(i).Item("FName") & "") & _
-      "' AND Coalesce(AbookLastName, '')='" & Apostrophe(dt.Rows(i).Item("LName") & "") & _
-      "' AND Coalesce(AbookCompanyName, '')='" & Apostrophe(dt.Rows(i).Item("CompanyName") & "") & _
-      "' AND Coalesce(AbookCorpTitle, '')='" & Apostrophe(dt.Rows(i).Item("Title") & "") & _
-      "' AND ABookEntityTypeUC_FK=" & eABookEntityTypes.eIndividual
-      uc = SqlGetDuplicateUCMSDE(sql)
+      " WHERE Coalesce(AbookSalutation, '')=@p0 AND Coalesce(AbookFirstName, '')=@p1" & _
+      " AND Coalesce(AbookLastName, '')=@p2 AND Coalesce(AbookCompanyName, '')=@p3" & _
+      " AND Coalesce(AbookCorpTitle, '')=@p4 AND ABookEntityTypeUC_FK=" & eABookEntityTypes.eIndividual
+      uc = SqlGetDuplicateUCMSDE(sql, dt.Rows(i).Item("Salutation") & "", dt.Rows(i).Item("FName") & "", dt.Rows(i).Item("LName") & "", dt.Rows(i).Item("CompanyName") & "", dt.Rows(i).Item("Title") & "")
 
       If uc = "" Then
         contact = New ZallaLix.clsAddressBookIndividual
@@ -190,8 +187,8 @@ Partial Public Class SRVB6DataImport
         contact.Dispose()
       End If
 
-      sql = "UPDATE Contacts SET SRNetID=" & uc & " WHERE UniqueCode=" & dt.Rows(i).Item("UniqueCode")
-      ExecuteSQL(sql)
+      sql = "UPDATE Contacts SET SRNetID=? WHERE UniqueCode=?"
+      ExecuteSQL(sql, uc, dt.Rows(i).Item("UniqueCode"))
     Next
 
     bl = Nothing

@@ -385,9 +385,13 @@ Partial Public Class SRVB6DataImport
 
     End Function
 
-    Private Sub ExecuteSQL(ByVal sql As String)
+    Private Sub ExecuteSQL(ByVal sql As String, ByVal ParamArray values() As Object)
         cmd = New OleDbCommand(sql, cn)
         cmd.CommandType = CommandType.Text
+        ' values are the sql's ? parameters, in order.
+        For Each value As Object In values
+            cmd.Parameters.AddWithValue("?", value)
+        Next
         cmd.ExecuteNonQuery()
     End Sub
 
