@@ -86,7 +86,7 @@ Public Class SRToSRDataExportTests
         ' The network user, and the team settings a first start of the network program leaves.
         Use(newinfo)
         Call (New SRBusinessLogic.SRBLUserSecurity).CreateUser("agent", "secret", "User", New ZallaLix.clsAddressBookIndividual, True, "", "")
-        Scalar(newinfo.DBDatabase, "INSERT INTO tblAdminTeamSettings (EnableTeams, FilterByTeams) VALUES (0, 0)")
+        Scalar(newinfo.DBDatabase, "INSERT INTO tblAdminTeamSettings (EnableTeams, FilterByTeams) VALUES (@p0, @p1)", False, False)
         Use(oldinfo)
 
         Assert.True(Global.SRVB6DataImport.SRToSRDataExport.CheckDBVersion(oldinfo, newinfo))
@@ -115,7 +115,7 @@ Public Class SRToSRDataExportTests
         For Each name As String In {"7 Elm Row", "12 Oak Court"}
             Assert.Equal("agent", Scalar(newinfo.DBDatabase, "SELECT PropertyWhoEnteredUserLogin_FK FROM tblProperty WHERE PropertyFileAsName=@p0", name))
         Next
-        Assert.Equal(4, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblSRImportUCMaps WHERE TableUC_FK IN (1, 2)")))
+        Assert.Equal(4, CInt(Scalar(newinfo.DBDatabase, "SELECT COUNT(*) FROM tblSRImportUCMaps WHERE TableUC_FK IN (@p0, @p1)", 1, 2)))
 
         ' SRImportRollbackForm, on the network database, undoes that import by its number.
         Use(newinfo)
