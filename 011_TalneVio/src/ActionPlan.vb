@@ -57,7 +57,7 @@ Public Class ActionPlan
         Dim dummy As EventArgs
         ' Templates are limited to this deal type, by its enum number, and to the given team list.
         sql = (New SRBusinessLogic.SRBLAddressBookActionPlan).GetActionPlanTemplatesForUserSQL("APT.ActionPlanTemplateUC AS Value, APT.ActionPlanName AS Display", "APT.ActionPlanName", "", "ActionPlanTemplateType = " & CType(DealType, String), teamucs)
-        FillListBoxWithSql(lstActionPlans, sql)
+        TalneVio.Global.Functions.Listbox.FillListBoxWithSql(lstActionPlans, sql)
 
         LoadingData = False
         lstActionPlans_SelectedIndexChanged(Me, dummy)

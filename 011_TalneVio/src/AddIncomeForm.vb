@@ -161,7 +161,7 @@ Public Class AddIncomeForm
 
             ' The total is recalculated here only when the edited amount parses to a nonzero
             ' number.
-            If Val(GetOnlyNumbersAndDecimal(GetSelectedCellValue(gexAddIncome, "Amount", True, True))) <> 0 Then
+            If Val(TalneVio.Global.Functions.DataFormat.GetOnlyNumbersAndDecimal(GetSelectedCellValue(gexAddIncome, "Amount", True, True))) <> 0 Then
                 CalculateTotalAddIncome()
             End If
 

@@ -1,6 +1,5 @@
 Imports ZallaLix.clsSYSATRAGlobal
 Imports SRBusinessLogic
-Imports FenriLio = FenriLio
 Imports ZallaLix
 
 Partial Public Class ContactForm
@@ -123,30 +122,30 @@ Partial Public Class ContactForm
                 ' below, so the text must match "Add To My Contacts" exactly.
                 If cmdAddRemoveToMyContacts.Text = "Add To My Contacts" Then
                     mANYc = New SRBLAddressBook
-                    mANYc.AddToMyContacts(mContact.UniqueCode, PublicVariables.CurrentUserID, False)
+                    mANYc.AddToMyContacts(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID, False)
                     cmdAddRemoveToMyContacts.Text = "Remove From My Contacts"
                     ' Reload the current folder so its list shows the change, then bring this form
                     ' back to the front.
                     TalneVioApp.MainForm.CurrentFolder.Load()
                     Me.BringToFront()
                 Else
-                    Select Case mANYc.GetUserContactRelationship(mContact.UniqueCode, PublicVariables.CurrentUserID)
-                        Case SRBLAddressBook.eUserContactRelationships.OwnedByMe
+                    Select Case mANYc.GetUserContactRelationship(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID)
+                        Case SRBLAddressBook.eUserContactRelationships.eOwner
                             Dim MsgBoxReply As MsgBoxResult
                             ' An owner who leaves the list gives up ownership. The owner and
                             ' private flag are cleared both through SRBLAddressBook and on
                             ' mContact, and the form is marked changed.
                             MsgBoxReply = MsgBoxes.StandardQuestion("You are the owner of the contact.  Removing this contact from your list makes it a public contact.  Are you sure you want to remove it?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Remove From My Contacts?")
                             If MsgBoxReply = MsgBoxResult.Yes Then
-                                mANYc.RemoveFromMyContacts(mContact.UniqueCode, PublicVariables.CurrentUserID)
+                                mANYc.RemoveFromMyContacts(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID)
                                 mContact.OwnerID = ""
-                                mANYc.MakeContactPublic(mContact.UniqueCode, PublicVariables.CurrentUserID)
+                                mANYc.MakeContactPublic(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID)
                                 mContact.IsPrivate = False
                                 cmdAddRemoveToMyContacts.Text = "Add To My Contacts"
                                 ContactControl.DidDataChange = True
                             End If
                         Case Else
-                            mANYc.RemoveFromMyContacts(mContact.UniqueCode, PublicVariables.CurrentUserID)
+                            mANYc.RemoveFromMyContacts(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID)
                             cmdAddRemoveToMyContacts.Text = "Add To My Contacts"
                             TalneVioApp.MainForm.CurrentFolder.Load()
                             Me.BringToFront()
@@ -425,7 +424,7 @@ Partial Public Class ContactForm
                 cmdUpdateLastVerified.Visible = True
                 ' Only the owner, or a user with the take-ownership right, may share with other
                 ' users' lists.
-                If mContact.OwnerID = PublicVariables.CurrentUserID _
+                If mContact.OwnerID = FenriLio.PublicVariables.CurrentUserID _
                 Or sc.HasSecurityRight(dsSecurityRights, FenriLio.Enums.eSecurityRight.eEditContactOwnership) _
                 Then
                     cmdAddToOtherUsersLists.IsEnabled = True
@@ -437,7 +436,7 @@ Partial Public Class ContactForm
                 ' caption reflects the user's current relationship to the contact.
                 If mContact.OwnerID <> "" And mEditMode = DataFormEditMode.ViewOnly Then
                     cmdAddRemoveToMyContacts.Enabled = Janus.Windows.UI.InheritableBoolean.False
-                ElseIf c.GetUserContactRelationship(mContact.UniqueCode, PublicVariables.CurrentUserID) <> SRBLAddressBook.eUserContactRelationships.eNotRelated Then
+                ElseIf c.GetUserContactRelationship(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID) <> SRBLAddressBook.eUserContactRelationships.eNotRelated Then
                     cmdAddRemoveToMyContacts.Text = "Remove From My Contacts"
                 Else
                     cmdAddRemoveToMyContacts.Text = "Add To My Contacts"
@@ -487,7 +486,7 @@ Partial Public Class ContactForm
                 Dim watcherIDs() As String
                 Dim x As Integer
                 Dim y As Integer
-                ownerIDs = Split(Functions.User.GetIdsForAllContactsLists(dsSupervisorsAndAssistants, PublicVariables.CurrentUserID), ",")
+                ownerIDs = Split(Functions.User.GetIdsForAllContactsLists(dsSupervisorsAndAssistants, FenriLio.PublicVariables.CurrentUserID), ",")
                 watcherIDs = Split(mWatchers, ",")
                 For x = 0 To UBound(ownerIDs)
                     If ownerIDs(x) = mContact.OwnerID Then

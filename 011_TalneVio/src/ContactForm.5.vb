@@ -105,6 +105,28 @@ Partial Public Class ContactForm
 
     End Sub
 
+    ''' <summary>
+    ''' Lays the grid out (SetupGridEx) and lists the contact's action plan items in it, with the
+    ''' Hidden_MarkToSave column that CellUpdated sets on an edited row.
+    ''' </summary>
+    Private Sub FillActionPlanInfo()
+        Dim D As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+        Dim dt As DataTable
+
+        SetupGridEx()
+        D.SQL = "SELECT ABookActionPlanUC AS Hidden_ABookActionPlanUC, ABookActionPlanABookUC_FK AS Hidden_ABookActionPlanABookUC_FK, ABookActionPlanTemplate AS [Plan], ABookActionPlanCompleted AS Completed, ABookActionPlanEvent AS Event, ABookActionPlanEMailDocName as [Docs or Emails], ABookActionPlanDate AS Date, ABookActionPlanExportAppt AS [Export Appt], ABookActionPlanExportToDo as [Export To Do], ABookActionPlanComments as Information, ABookActionPlanApptUC_FK AS Hidden_ABookActionPlanApptUC_FK, ABookActionPlanToDoUC_FK AS Hidden_ABookActionPlanToDoUC_FK, ABookActionPlanEMailDocUC_FK as Hidden_ABookActionPlanEMailDocUC_FK, ABookActionPlanEMailDocName as Hidden_ABookActionPlanEMailDocName FROM tblABookActionPlan WHERE ABookActionPlanABookUC_FK = @ABookUC ORDER BY ABookActionPlanTemplate, ABookActionPlanDate"
+        D.InitializeCommand()
+        D.AddParameter("@ABookUC", SqlDbType.Int, 4, mUniqueCode)
+        dt = D.GetDataTable
+
+        If Not ActionColDataTable.Columns.Contains("Hidden_MarkToSave") Then ActionColDataTable.Columns.Add("Hidden_MarkToSave")
+        For Each r As DataRow In dt.Rows
+            ActionColDataTable.ImportRow(r)
+        Next
+        gexActionPlan.DataSource = ActionColDataTable
+        gexActionPlan.Refetch()
+    End Sub
+
     Private Sub FillActionPlanCollectionObject()
         Dim ContactActionPlan As ZallaLix.clsAddressBookActionPlan
         Dim qry As New SRBLAddressBookActionPlan

@@ -168,7 +168,7 @@ Public Class FaxCoverSheet
         Dim objWord, objDoc
         Dim strSpellCheck As String
         SpellCheck = oldText
-        objWord = CreateTheObject("Word.Application", "localhost")
+        objWord = SRBusinessLogic.Global.Functions.Misc.CreateTheObject("Word.Application", "localhost")
 
         ' The fourth argument, False, adds the blank document without showing it.
         objDoc = objWord.Documents.Add(, , , False)

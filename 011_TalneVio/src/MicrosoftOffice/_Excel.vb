@@ -172,7 +172,7 @@ Public Class _Excel
         With MyExcel.Range(GetExcelColNum(colnum) & rownum)
             .Font.Bold = True
             .Font.Underline = True
-            .Font.Color = vbBlue
+            .Font.Color = RGB(0, 0, 255)
             .Value = str
         End With
     End Sub
