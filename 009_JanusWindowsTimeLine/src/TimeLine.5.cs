@@ -315,14 +315,14 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void UpdateItemFromLayout(TimeLineItem item, JanusLayoutReader reader)
         {
-            object dataItem = this.listManager.List[item.rowIndex];
+            object dataItem = this.listManager.List[item.ownerIndex];
             if (dataItem is IEditableObject)
             {
                 ((IEditableObject)dataItem).BeginEdit();
             }
-            SetItemValue(dataItem, GetStartTimeMember(), item.StartTime, item.rowIndex);
-            SetItemValue(dataItem, GetEndTimeMember(), item.EndTime, item.rowIndex);
-            SetItemValue(dataItem, GetTextMember(), item.Text, item.rowIndex);
+            SetItemValue(dataItem, GetStartTimeMember(), item.StartTime, item.ownerIndex);
+            SetItemValue(dataItem, GetEndTimeMember(), item.EndTime, item.ownerIndex);
+            SetItemValue(dataItem, GetTextMember(), item.Text, item.ownerIndex);
             // fieldIndex counts every field in fields order, including fields with no stored value,
             // so each field keeps its numbered name. A null value leaves that field unchanged. For
             // example, if only fields 0 and 2 have stored values, those two are written and field
@@ -333,7 +333,7 @@ namespace Janus.Windows.TimeLine
                 object propertyValue = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + fieldIndex, field.Type, null);
                 if (propertyValue != null)
                 {
-                    SetItemValue(dataItem, field.DataMember, propertyValue, item.rowIndex);
+                    SetItemValue(dataItem, field.DataMember, propertyValue, item.ownerIndex);
                 }
                 fieldIndex++;
             }
@@ -1020,10 +1020,10 @@ namespace Janus.Windows.TimeLine
                 // While handleItemDeleted is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
                 // The row is removed here instead, looked up by the list index held in ajl.
                 handleItemDeleted = false;
-                this.listManager.RemoveAt(item.rowIndex);
+                this.listManager.RemoveAt(item.ownerIndex);
                 if (rowCache != null)
                 {
-                    RowNode row = rowCache.FindByChildIndex(item.rowIndex);
+                    RowNode row = rowCache.FindByChildIndex(item.ownerIndex);
                     if (row != null)
                     {
                         rowCache.Remove(row);
@@ -1321,7 +1321,7 @@ namespace Janus.Windows.TimeLine
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
                             // into the list.
                             deletedItem.indexInCollection = -1;
-                            deletedItem.rowIndex = -1;
+                            deletedItem.ownerIndex = -1;
                             InvalidateLayout();
                             RebuildRows();
                         }

@@ -94,7 +94,7 @@ namespace Janus.Windows.TimeLine
             }
             // Sorting runs after all record rows are added and before formatting, which walks
             // ChildRows in their final order.
-            groupBuilder.Children.AddSortRows();
+            groupBuilder.Children.Sort();
             this.rootRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
             Graphics g1 = this.CreateGraphics();
@@ -138,13 +138,13 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         public void Reset()
         {
-            this.SelectedHeaderTextColor.Reset();
-            this.ScaleFormatStyle.Reset();
-            this.RowFormatStyle.Reset();
-            this.ItemFormatStyle.Reset();
-            this.SelectedItemFormatStyle.Reset();
-            this.FieldsFontSize.Reset();
-            this.ArrowsColor.Reset();
+            this.selectedInactiveFormatStyle.Reset();
+            this.lowerScaleTierFormatStyle.Reset();
+            this.rowHeadersFormatStyle.Reset();
+            this.itemFormatStyle.Reset();
+            this.selectedFormatStyle.Reset();
+            this.upperScaleTiersFormatStyle.Reset();
+            this.itemsBarFormatStyle.Reset();
             BackgroundImage = null;
             backgroundImageDrawMode = BackgroundImageDrawMode.Stretch;
             this.BorderStyle = Janus.Windows.TimeLine.BorderStyle.SunkenLight3D;
@@ -152,11 +152,11 @@ namespace Janus.Windows.TimeLine
             this.alphaMode = AlphaMode.Opaque;
             this.selectionAlphaMode = AlphaMode.Empty;
             this._selectionGradientPower = 0.0f;
-            this._selectionForeAlphaMode = AlphaMode.Empty;
+            this.foreColorAlphaMode = AlphaMode.Empty;
             this.itemImageIndex = -1;
             this._topTierScaleHeight = 20;
-            this._topTierScaleAppearance = Appearance.Light3D;
-            this._topTierScaleLineStyle = ItemsLineStyle.None;
+            this.appearance = Appearance.Light3D;
+            this.itemsLineStyle = ItemsLineStyle.None;
             this._dayMaxItemScale = -1;
             this.BackColor = System.Drawing.SystemColors.Window;
             this._queryObjectsForeColor = System.Drawing.SystemColors.Window;
@@ -164,7 +164,7 @@ namespace Janus.Windows.TimeLine
             this.FlatBorderColor = System.Drawing.SystemColors.ControlDark;
             this._itemsSelectable = true;
             this.ThemedAreas = ThemedArea.All;
-            this.Hover.Reset();
+            this.groupRowFormatStyle.Reset();
             this.useAdvancedFormat = true;
             this._autoColorSchemeColors = true;
             this.firstDayOfWeek = DayOfWeek.Sunday;
@@ -211,7 +211,7 @@ namespace Janus.Windows.TimeLine
                 if (itemsPrefix != value)
                 {
                     itemsPrefix = value;
-                    this.RefreshItems();
+                    this.RebuildRows();
                 }
             }
         }
@@ -228,7 +228,7 @@ namespace Janus.Windows.TimeLine
                 if (itemsSufix != value)
                 {
                     itemsSufix = value;
-                    this.RefreshItems();
+                    this.RebuildRows();
                 }
             }
         }
@@ -495,8 +495,8 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void InitSource()
         {
-            this.layoutItems.AddInitList();
-            this.items.AddInitList();
+            this.layoutItems.DoSetDirtyProperty();
+            this.items.DoSetDirtyProperty();
 
             // When unbound, the binding is cleared and nothing is read.
             if (this.currencyManager == null)
@@ -513,7 +513,7 @@ namespace Janus.Windows.TimeLine
                     for (int i = 0; i < this.currencyManager.Count; i++)
                     {
                         TimeLineItem item = new TimeLineItem();
-                        this.layoutItems.BindingAddNew(item);
+                        this.layoutItems.DoSetDirtyProperty(item, this.layoutItems.Count);
                         ItemEventArgs e = new ItemEventArgs(item);
                         OnItemRead(e);
                     }
@@ -643,19 +643,19 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         internal void Apply()
         {
-            this.items.AddInitList();
+            this.items.DoSetDirtyProperty();
             foreach (TimeLineItem item in layoutItems)
             {
                 if (FilterConditionApplied != null)
                 {
                     if (FilterConditionApplied.match(item))
                     {
-                        this.items.BindingAddNew(item);
+                        this.items.DoSetDirtyProperty(item, this.items.Count);
                     }
                 }
                 else
                 {
-                    this.items.BindingAddNew(item);
+                    this.items.DoSetDirtyProperty(item, this.items.Count);
                 }
             }
         }
@@ -974,7 +974,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
                     if ((obj2 == null) || (obj2 == DBNull.Value))
                     {
                         return DateTime.MinValue;
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
                     if ((obj2 == null) || (obj2 == DBNull.Value))
                     {
                         return DateTime.MinValue;
@@ -1040,7 +1040,7 @@ namespace Janus.Windows.TimeLine
                     if (!field.Equals(string.Empty))
                     {
                         PropertyDescriptor property = properties.Find(field, true);
-                        object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
+                        object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
                         return obj2.ToString();
                     }
                 }
@@ -1067,7 +1067,7 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
+                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
                     return obj2.ToString();
                 }
                 return string.Empty;
@@ -1115,7 +1115,7 @@ namespace Janus.Windows.TimeLine
                 // other lists the control reports the change itself.
                 if ((this.currencyManager != null) && !typeof(IBindingList).IsAssignableFrom(this.currencyManager.List.GetType()))
                 {
-                    this.OnItemChanged(rowPos);
+                    this.HandleListItemChanged(rowPos);
                 }
             }
         }
@@ -1128,7 +1128,7 @@ namespace Janus.Windows.TimeLine
         /// <param name="itemValue">Value of the member of the current item</param>
         internal void SetItemFieldValue(TimeLineItem item, string field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, field, itemValue, item.rowIndex);
+            this.SetItemValue(item.DataRow, field, itemValue, item.ownerIndex);
         }
 
         /// <summary>
@@ -1139,12 +1139,12 @@ namespace Janus.Windows.TimeLine
         /// <param name="itemValue">Value of the member of the current item</param>
         internal void SetItemFieldValue(TimeLineItem item, int field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, this.fields[field].DataMember, itemValue, item.rowIndex);
+            this.SetItemValue(item.DataRow, this.fields[field].DataMember, itemValue, item.ownerIndex);
         }
 
         internal void SetItemFieldValue(TimeLineItem item, TimeLineField field, object itemValue)
         {
-            this.SetItemValue(item.DataRow, field.DataMember, itemValue, item.rowIndex);
+            this.SetItemValue(item.DataRow, field.DataMember, itemValue, item.ownerIndex);
         }
 
         /// <summary>
@@ -1200,7 +1200,7 @@ namespace Janus.Windows.TimeLine
                         PropertyDescriptor property = props.Find(field.DataMember, true);
                         if (property != null)
                         {
-                            object obj2 = property.GetValue(this.currencyManager.List[item.rowIndex]);
+                            object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
                             return obj2;
                         }
                         else

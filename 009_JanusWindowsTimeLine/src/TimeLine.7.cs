@@ -347,6 +347,7 @@ namespace Janus.Windows.TimeLine
 				{
 					ass = new RowInfo(RowType.Group, schim, mc);
 					ass.GroupIndex = kc.Group.Index;
+					ass.GroupRow = FindGroupRow(schim);
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
@@ -1367,6 +1368,27 @@ namespace Janus.Windows.TimeLine
 				Apply();
 				FillData();
 			}
+		}
+
+		/// <summary>
+		/// The group row built for a group node; the group rows are built again first when group
+		/// nodes were added since (groupsChanged).
+		/// </summary>
+		private TimeLineGroupRow FindGroupRow(RowNode node)
+		{
+			if (groupsChanged || groupRows == null)
+			{
+				InitializeValueLists();
+				groupsChanged = false;
+			}
+			foreach (TimeLineGroupRow groupRow in groupRows)
+			{
+				if (groupRow.GetGroupDescriptorNode() == node)
+				{
+					return groupRow;
+				}
+			}
+			return null;
 		}
 
 		/// <summary>

@@ -235,7 +235,7 @@ namespace Janus.Windows.TimeLine
 						this.layoutItems.InnerRemove(timeLineItem);
 					}
 					this.InvalidateItems();
-					timeLineItem.rowIndex = -1;
+					timeLineItem.ownerIndex = -1;
 					break;
 				case EditType.Clear:
 					this.InPlaceEditItem = null;
@@ -727,7 +727,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// An item starting exactly at dateVisibleFirst is skipped if it is the
 							// firstIndex item or its d() is at or past lastIndex.
-							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.rowIndex == firstIndex || itemTemp.d() >= lastIndex)))
+							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.d() >= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime < itemTemp.StartTime)
 								{
@@ -820,7 +820,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// Same tie rule as FindPreviousItem, but with d() at or before
 							// lastIndex.
-							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.rowIndex == firstIndex || itemTemp.d() <= lastIndex)))
+							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.d() <= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime > itemTemp.StartTime)
 								{

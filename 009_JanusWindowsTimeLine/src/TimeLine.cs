@@ -67,6 +67,21 @@ namespace Janus.Windows.TimeLine
         private int itemHeightDefaultValue;
         private Color emptyBackGround;
         private bool themedAreas;
+        // Values Reset (TimeLine.6) puts back to their defaults.
+        private float _selectionGradientPower;
+        private int _topTierScaleHeight;
+        private int _dayMaxItemScale;
+        private Color _queryObjectsForeColor;
+        private bool _drawGroupRowLines;
+        private bool _itemsSelectable;
+        private bool useAdvancedFormat;
+        private bool _autoColorSchemeColors;
+        private DateTime _rangeEndDate;
+        private DateTime _rangeStartDate;
+        private const string LAYOUTTAG = "TimeLine";
+        private string _layoutTag;
+        private object _themedAreasAvailable;
+        private bool _autoHeight;
         // The area HitTest gives for the current item's corner; null while there is none.
         private object visibleEditorItem;
         private ItemSizeMode itemSizeMode;
@@ -1199,7 +1214,7 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.FindPreviousItem(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
+                        this.FindPreviousItem(trTarget, this.focusedItem.StartTime, this.focusedItem.ownerIndex,
                             this.focusedItem.Lane);
                     }
                     break;
@@ -1250,7 +1265,7 @@ namespace Janus.Windows.TimeLine
 
                         trTarget = this.GetPreviousGroup();
 
-                        this.FindNextItem(trTarget, this.focusedItem.StartTime, this.focusedItem.rowIndex,
+                        this.FindNextItem(trTarget, this.focusedItem.StartTime, this.focusedItem.ownerIndex,
                             this.focusedItem.Lane);
                     }
                     break;

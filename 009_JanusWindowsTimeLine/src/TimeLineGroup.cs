@@ -26,6 +26,11 @@ namespace Janus.Windows.TimeLine
 		/// Position in the owning collection, or -1 while detached. Only the collection updates it.
 		/// </summary>
 		internal int index = -1;
+		/// <summary>
+		/// A control shown in place of the level's item rows. The TimeLine gives no level one, so
+		/// the rows of every level are listed.
+		/// </summary>
+		internal System.Windows.Forms.Control GroupHeaderPanel = null;
 		private TimeLineFormatStyle formatStyle;
 
 		/// <summary>

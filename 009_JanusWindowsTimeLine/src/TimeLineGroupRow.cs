@@ -186,6 +186,23 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// RowNode
 		/// </summary>
+		/// <summary>
+		/// The item rows directly under this group row; a row with child groups has none.
+		/// </summary>
+		internal ArrayList ChildRows
+		{
+			get
+			{
+				ArrayList rows = new ArrayList();
+				foreach (RowNode node in this.nodes)
+				{
+					if (node.Record != null)
+						rows.Add(node);
+				}
+				return rows;
+			}
+		}
+
 		internal RowNode GetGroupDescriptorNode()
 		{
 			return this.groupDescriptor;

@@ -178,7 +178,6 @@ namespace Janus.Windows.TimeLine
 
         private bool allDayEvent = false;
         private object tag = null;
-        internal int rowIndex = -1;
         internal int indexInCollection = -1;
         /// <summary>
         /// The item's position in a TimeLineItemCollection that is not the public Items (set by that collection).
@@ -970,7 +969,7 @@ namespace Janus.Windows.TimeLine
             // are raised.
             item.Text = this.Text;
             item.toolTipText = this.ToolTipText;
-            item.rowIndex = this.rowIndex;
+            item.ownerIndex = this.ownerIndex;
             item.DrawFromRow = this.DrawFromRow;
             item.proposedLayoutRectangle = this.proposedLayoutRectangle;
             item._realDuration = this._realDuration;
