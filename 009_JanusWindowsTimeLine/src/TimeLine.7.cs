@@ -1392,6 +1392,76 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
+		/// True when the area is themed: the control is themed and the area is among ThemedAreas.
+		/// </summary>
+		internal bool ShouldApplyTheme(ThemedArea area)
+		{
+			return IsThemed && (ThemedAreas & area) == area;
+		}
+
+		/// <summary>
+		/// Repaints so the drop target highlight drawn while dragging is gone.
+		/// </summary>
+		private void DropUnHighlight()
+		{
+			Invalidate();
+		}
+
+		/// <summary>
+		/// The row the item is drawn in.
+		/// </summary>
+		private RowInfo GetRowOfItem(TimeLineItem item)
+		{
+			return GetAreaAt((int)item.proposedLayoutRectangle.X, (int)item.proposedLayoutRectangle.Y);
+		}
+
+		/// <summary>
+		/// Ends a drag: no item is dragged any more.
+		/// </summary>
+		private void ResetDrag()
+		{
+			dragging = false;
+			dragStarted = false;
+			draggedItem = null;
+			draggedItems = null;
+		}
+
+		/// <summary>
+		/// The date a number of bottom-tier intervals after date (before it for a negative count).
+		/// </summary>
+		private DateTime AddIntervals(DateTime date, float intervals)
+		{
+			return date.AddSeconds(intervals * secondsPerPixel);
+		}
+
+		/// <summary>
+		/// Seconds from date to the next grid line of the bottom tier; none when date lies on one.
+		/// With back set, the seconds back to the grid line at or before date.
+		/// </summary>
+		private double OOTest(DateTime date, bool back)
+		{
+			DateTime floor = Floor(date, BottomTier.Interval, BottomTier.Count);
+			if (back || floor == date)
+			{
+				return (floor - date).TotalSeconds;
+			}
+			return (AddIntervals(floor, 1) - date).TotalSeconds;
+		}
+
+		/// <summary>
+		/// Seconds the view moves by when a drag leaves the client area: one bottom-tier interval,
+		/// the one before the first date when back is set.
+		/// </summary>
+		private double HOffsetDiff(bool back)
+		{
+			if (back)
+			{
+				return (firstDate - AddIntervals(firstDate, -1)).TotalSeconds;
+			}
+			return secondsPerPixel;
+		}
+
+		/// <summary>
 		/// Drops the focused item, as when the selection changes.
 		/// </summary>
 		internal void ClearFocusedItem()

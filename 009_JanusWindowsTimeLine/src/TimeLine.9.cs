@@ -115,7 +115,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 			// Called even when Items is empty; CurrentItem is then left unchanged.
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (item != null)
 				CurrentItem = item;
 		}
@@ -133,7 +133,7 @@ namespace Janus.Windows.TimeLine
 					item = timeLineItem;
 				}
 			}
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (item != null)
 				CurrentItem = item;
 		}
@@ -163,7 +163,7 @@ namespace Janus.Windows.TimeLine
 						maxItem = ti;
 					}
 			}
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (maxItem != null)
 				CurrentItem = maxItem;
 		}
@@ -180,7 +180,7 @@ namespace Janus.Windows.TimeLine
 			}
 			// Without groups, the row is looked up at item.Index in visibleRows.
 			if (this.Groups.Count == 0)
-				SelectPreviousRow((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				FindPreviousItem((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
 				foreach (RowInfo row in this.visibleRows)
@@ -188,15 +188,15 @@ namespace Janus.Windows.TimeLine
 					// Walks from the group row one level above the item, so the move stays inside
 					// that group.
 					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.GroupIndex == item.Level - 1))
-						this.SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
+						this.FindPreviousItem(row, item.StartTime, item.Level, item.Index);
 				}
 				
 			}
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (this.focusedItem != null)
 			{
 				EnsureVisible(this.focusedItem);
-				EnsureFirstDateVisible(this.focusedItem);
+				EnsureVisible(this.focusedItem);
 			}
 		}
 		
@@ -224,7 +224,7 @@ namespace Janus.Windows.TimeLine
 						minItem = ti;
 					}
 			}
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (minItem != null)
 				CurrentItem = minItem;
 		}
@@ -238,20 +238,20 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 			if (this.Groups.Count == 0)
-				SelectNextRow((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				FindNextItem((RowInfo)this.visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 			else
 			{
 				foreach (RowInfo row in this.visibleRows)
 				{
 					if ((row.RowType == RowType.Group) && (row.GroupIndex == item.GroupIndex) && (row.GroupIndex == item.Level - 1))
-						this.SelectNextRow(row, item.StartTime, item.Level, item.Index);
+						this.FindNextItem(row, item.StartTime, item.Level, item.Index);
 				}
 			}
-			InitScrollEvent(FocusZone.Items);
+			FocusZone = FocusZone.Items;
 			if (this.focusedItem != null)
 			{
 				EnsureVisible(this.focusedItem);
-				EnsureFirstDateVisible(this.focusedItem);
+				EnsureVisible(this.focusedItem);
 			}
 		}
 		
@@ -259,7 +259,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectNextRow((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				FindNextItem((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 				// Reads back focusedItem after SelectNextRow, so the result is whatever that
 				// call leaves there.
 				return this.focusedItem;
@@ -270,7 +270,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (row.GroupIndex == item.GroupIndex)
 					{
-						SelectNextRow(row, item.StartTime, item.Level, item.Index);
+						FindNextItem(row, item.StartTime, item.Level, item.Index);
 						return this.focusedItem;
 					}
 				}
@@ -282,7 +282,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (this.Groups.Count == 0)
 			{
-				SelectPreviousRow((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
+				FindPreviousItem((RowInfo)visibleRows[item.Index], item.StartTime, item.Level, item.Index);
 				return this.focusedItem;
 			}
 			foreach (RowInfo row in this.visibleRows)
@@ -291,7 +291,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (row.GroupIndex == item.GroupIndex)
 					{
-						SelectPreviousRow(row, item.StartTime, item.Level, item.Index);
+						FindPreviousItem(row, item.StartTime, item.Level, item.Index);
 						return this.focusedItem;
 					}
 				}
@@ -323,7 +323,7 @@ namespace Janus.Windows.TimeLine
 			if (this.paintedItems == null)
 				return null;
 			// Points left of the time area, or on any tier header, never hit an item.
-			if (x<this.GetOffsetLeft(ClientRectangle.Left))
+			if (x<this.GetItemsAreaLeft(ClientRectangle.Left))
 				return null;
 			if (MiddleTier.Bounds.Contains(x,y))
 				return null;
@@ -418,7 +418,7 @@ namespace Janus.Windows.TimeLine
 								tooltext = hoverItem.Text;
 								break;
 							case ItemToolTip.UseToolTipMember:
-								tooltext = GetToolTipMemberText(hoverItem);
+								tooltext = GetToolTipValue(hoverItem);
 								break;
 						}
 						// An empty text shows nothing. This includes ItemToolTip values not listed
@@ -474,7 +474,7 @@ namespace Janus.Windows.TimeLine
 			// Shows only when the owning form has focus, or when the control is not on a form.
 			if (f == null || f.ContainsFocus)
 			{
-				if (VisualStyleHelper.IsAppThemed)
+				if (ThemeRenderer.IsThemed(false))
 				{
 					if (this.myToolTip == null)
 					{
@@ -576,7 +576,7 @@ namespace Janus.Windows.TimeLine
 					}
 					break;
 				case TimeLineInterval.Week:
-					date = FloorLargerIntervals(date);
+					date = Floor(date, TimeLineInterval.Day, 1);
 					if (diff!=1)
 					{
 						// Steps back whole weeks by the week-of-year number modulo diff. The week
@@ -649,7 +649,7 @@ namespace Janus.Windows.TimeLine
 			// Grab offset from the item's left edge, measured in bottom-tier units rather than
 			// pixels. AllMove subtracts it so the item keeps its position under the pointer
 			// instead of jumping its start to the pointer.
-			dragOffset = (this.mouseDownLocation.X - (int)(draggedItem.proposedLayoutRectangle.X)) / tempHTierWidth;
+			dragOffset = (int)((this.mouseDownLocation.X - (int)(draggedItem.proposedLayoutRectangle.X)) / tempHTierWidth);
 			
 			bool allowDrop = this.AllowDrop;
 			// The control must accept drops onto itself for its own drag events to fire. The
@@ -667,10 +667,10 @@ namespace Janus.Windows.TimeLine
 					DragDropEffects.Move | DragDropEffects.Scroll);
 			else
 				this.DoDragDrop(draggedItem, DragDropEffects.Move);
-			if (this.m_mouseUnDroped)
+			if (this.mouseUnDropped)
 			{
 				this.MouseRedrop(this.PointToClient(Cursor.Position));
-				this.m_mouseUnDroped = false;
+				this.mouseUnDropped = false;
 			}
 			// Reselects the items deselected above, whether the drag was dropped or cancelled.
 			foreach (TimeLineItem x in draggedItems)
@@ -726,7 +726,7 @@ namespace Janus.Windows.TimeLine
 				Point pt = this.PointToClient(Cursor.Position);
 				OverScroll(pt);
 				DateTime dateTime = GetDateTimeAt(pt);
-				if (this.m_SnapToGridLines)
+				if (this.snapToGridLines)
 					dateTime = Floor(dateTime, this.BottomTier.Interval, this.BottomTier.Count);
 				// GetDateTimeAt returns MinValue when the pointer is outside the time grid. The
 				// clones then snap back to their original values.
@@ -741,7 +741,7 @@ namespace Janus.Windows.TimeLine
 				else
 					if (dragType == ItemDragType.EndTimeChange)
 				{
-					if (this.m_SnapToGridLines)
+					if (this.snapToGridLines)
 						dateTime = dateTime.AddSeconds(OOTest(dateTime, false));
 					// Clamped so a resize never makes the end earlier than the start.
 					if (dateTime < draggedItem.StartTime)
@@ -762,7 +762,7 @@ namespace Janus.Windows.TimeLine
 				// Flags the drop so DragInitiate applies it through MouseRedrop once DoDragDrop
 				// returns.
 				this.dragging = false;
-				this.m_mouseUnDroped = true;
+				this.mouseUnDropped = true;
 			}
 			base.OnQueryContinueDrag (e);
 		}
@@ -797,13 +797,13 @@ namespace Janus.Windows.TimeLine
 				DateTime rowStartTime;
 				foreach (TimeLineItem x in this.draggedItems)
 				{
-					if (this.m_SnapToGridLines)
+					if (this.snapToGridLines)
 					{
-						rowStartTime = GetDateTimeAt((int)x.proposedLayoutRectangle.X + 1);
+						rowStartTime = e((int)x.proposedLayoutRectangle.X + 1);
 						rowStartTime = this.Floor(rowStartTime, this.BottomTier.Interval, this.BottomTier.Count);
 					}
 					else
-						rowStartTime = GetDateTimeAt((int)x.proposedLayoutRectangle.X);
+						rowStartTime = e((int)x.proposedLayoutRectangle.X);
 					// End is rebuilt from the duration so a move never changes an item's length.
 					DateTime rowEndTime = rowStartTime + x.Duration;
 					DroppingItemEventArgs die = new DroppingItemEventArgs(x.BoundItem, rowStartTime, rowEndTime, dRow);
@@ -824,7 +824,7 @@ namespace Janus.Windows.TimeLine
 			else
 				draggedItem.BoundItem.StartTime = draggedItem.StartTime;
 			if (dropRow != null && dropRow.GroupRow != null)
-				dropRow.GroupRow.GroupRootRow.Root.RefreshRows();
+				this.RebuildRows();
 			ResetDrag();
 		}
         private void FillGroupRowData(TimeLineGroupRow groupRow, TimeLineItem item)
@@ -842,7 +842,7 @@ namespace Janus.Windows.TimeLine
 			OnDraggingItem(drgie);
 			if (drgie.Cancel)
 				return;
-			double dur = Duration(draggedItem.StartTime,date);
+			double dur = DateTimeToPixelX(draggedItem.StartTime,date);
 			this.draggedItem.EndTime = date;
 			this.draggedItem.DragDuration = dur;
 			// Pixel width equals the duration in bottom-tier units times the unit width. For
@@ -858,12 +858,12 @@ namespace Janus.Windows.TimeLine
 			if (drgie.Cancel)
 				return;
 			this.draggedItem.StartTime = date;
-			double cumulativeWidth = Duration(myGridArea.Start, date);
+			double cumulativeWidth = DateTimeToPixelX(MinDate, date);
 			// Pixel left of the new start: units since the grid start, minus the horizontal scroll
 			// offset, times the unit width.
-			float dragX = this.ClientRectangle.Left + (float)((cumulativeWidth - hOffset)*tempHTierWidth);
+			float dragX = this.ClientRectangle.Left + (float)((cumulativeWidth - visibleStartPixel)*tempHTierWidth);
 			this.draggedItem.DragLeft = (int)dragX;
-			double dragDur = Duration(date,this.draggedItem.EndTime);
+			double dragDur = DateTimeToPixelX(date,this.draggedItem.EndTime);
 			this.draggedItem.DragDuration = dragDur;
 			this.draggedItem.DragWidth= dragDur*tempHTierWidth;
 		}
@@ -899,7 +899,7 @@ namespace Janus.Windows.TimeLine
 				OnDraggingItem(drgie);
 				if (drgie.Cancel)
 					return;
-				double cumulativeWidth = Duration(MinDate, date);
+				double cumulativeWidth = DateTimeToPixelX(MinDate, date);
 				cumulativeWidth -= draggedItem.DragPosition;
 				int level = -1;
 				RowInfo row = GetAreaAt(pt);
@@ -908,10 +908,10 @@ namespace Janus.Windows.TimeLine
 				{
 					if (row.GroupRow != null)
 					{
-						if (row.GroupRow.RowType == RowType.Record || row.GroupRow != null)
-							level = row.GroupRow.Level;
+						if (row.RowType == RowType.Record || row.GroupRow != null)
+							level = row.GroupRow.Group.Index;
 						else
-							level = row.GroupRow.Level + 1;
+							level = row.GroupRow.Group.Index + 1;
 					}
 					else
 						level = row.GroupIndex;
@@ -963,7 +963,7 @@ namespace Janus.Windows.TimeLine
 					scroll=true;
 					overscrollVertical = true;
 				}
-				else if ( pt.Y <= TopTierHeight + this.ClientRectangle.Top + 1)
+				else if ( pt.Y <= TopTier.Height + this.ClientRectangle.Top + 1)
 				{
 					overscrollDirection=false;
 					scroll=true;
@@ -999,11 +999,11 @@ namespace Janus.Windows.TimeLine
 			{
 				if (overscrollDirection)
 				{
-					this.VScrollBar.Value++;
+					base.VScroll.Value++;
 				}
 				else
 				{
-					this.VScrollBar.Value--;
+					base.VScroll.Value--;
 				}
 			}
 			else
@@ -1012,12 +1012,12 @@ namespace Janus.Windows.TimeLine
 				{
 					// Setting Value does not raise the Scroll event, so the horizontal step
 					// reports itself through OnHorizontalScroll.
-					this.HScrollBar.Value++;
+					base.HScroll.Value++;
 					OnHorizontalScroll(ScrollEventType.SmallIncrement);
 				}
 				else
 				{
-					this.HScrollBar.Value--;
+					base.HScroll.Value--;
 					OnHorizontalScroll(ScrollEventType.SmallDecrement);
 				}
 			}
@@ -1026,12 +1026,12 @@ namespace Janus.Windows.TimeLine
 		internal int ColumnRowTestX()
 		{
 			int i = this.ClientRectangle.Left;
-			if (m_groupsTLRows.Count>0)
+			if (groups.Count>0)
 			{
 				// One indent per group level except the last, then either the header width or one
 				// more indent. For example, 3 groups, indent 20 and header 100 give Left+140.
-				i += (m_groupsTLRows.Count-1)*GroupIndent;
-				if (m_RowHeaderWidth)
+				i += (groups.Count-1)*GroupIndent;
+				if (showLastGroupAsRowHeader)
 				{
 					i += RowHeaderWidth;
 				}
@@ -1049,7 +1049,7 @@ namespace Janus.Windows.TimeLine
 			if (e.Button == MouseButtons.Left && !mouseDownLocation.IsEmpty && IsOutsideDragSize(e.X,e.Y))
 			{
 				bool pickup=false;
-				Rectangle rec = this.focusedItem.proposedLayoutRectangle;
+				Rectangle rec = Utilities.ToRectangle(this.focusedItem.proposedLayoutRectangle);
 				bool AddSmidge = false;
 				// Items narrower than 10 px are hit-tested as 10 px wide so a resize can still be
 				// grabbed. The pointer's direction then picks which edge moves.
@@ -1102,14 +1102,14 @@ namespace Janus.Windows.TimeLine
 			}
 			// Range selection on the time scale. The pointer time is floored to the bottom tier,
 			// and the view scrolls when the pointer leaves the client area.
-			if (m_boundsDrag)
+			if (selectingRange)
 			{
-				DateTime endTime = this.GetDateTimeAt(e.X);
+				DateTime endTime = this.e(e.X);
 				if (endTime == System.DateTime.MinValue)
 				{
 					if (e.X >= ClientRectangle.Right)
 					{
-						endTime = this.GetDateTimeAt(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
+						endTime = this.e(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
 						this.FirstDate = firstDate.AddSeconds(this.HOffsetDiff(false));
 					}
 					else if (e.X <= ClientRectangle.Left)
@@ -1167,14 +1167,14 @@ namespace Janus.Windows.TimeLine
 		protected override void  OnLostFocus(EventArgs e)
 		{
 			base.OnLostFocus (e);
-			if (m_snapWheel)
+			if (calendarDropped)
 			{
 				// Closes any dropped-down display or zoom wheel when focus leaves.
-				if (this.m_displayWheel.m_zoomWheel != null && this.m_displayWheel.m_zoomWheel.m_timeWheelUnDrop)
+				if (this.dropDownCalendar.monthDropDown != null && this.dropDownCalendar.monthDropDown.Visible)
 				{
-					this.m_displayWheel.m_zoomWheel.UnDrop(false);
+					this.dropDownCalendar.monthDropDown.UnDrop(false);
 				}
-				m_displayWheel.UnDrop(false);
+				dropDownCalendar.UnDrop(false);
 			}
 			Invalidate();
 		}
@@ -1246,7 +1246,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				HideToolTip();
+				HotItem = null;
 				return true;
 			}
 		}
@@ -1258,12 +1258,12 @@ namespace Janus.Windows.TimeLine
 			{
 				if (editingItem != value)
 				{
-					HideToolTip();
+					HotItem = null;
 					if (itemEditor != null && editingItem != null)
 					{
 						// The old item's text is committed before switching to the new item.
 						editingItem.Text = itemEditor.textBox.Text;
-						UpdateItemText(editingItem);
+						NotifyItemEdited(editingItem);
 						itemEditor.Dispose();
 						itemEditor = null;
 					}

@@ -82,6 +82,10 @@ namespace Janus.Windows.TimeLine
         private string _layoutTag;
         private object _themedAreasAvailable;
         private bool _autoHeight;
+        // Drag state read by the mouse handlers (TimeLine.9): a drop waiting to be applied once
+        // DoDragDrop returns, and whether dragged times snap to the bottom tier's grid lines.
+        private bool mouseUnDropped;
+        private bool snapToGridLines;
         // The area HitTest gives for the current item's corner; null while there is none.
         private object visibleEditorItem;
         private ItemSizeMode itemSizeMode;

@@ -38,6 +38,11 @@ namespace Janus.Windows.TimeLine
         private Timer tVisible;
         public string Text = "";
         private Point visiblePos = Point.Empty;
+        /// <summary>
+        /// Offset from the mouse the TimeLine sets before Display(string, Control), which places
+        /// the tip 16 pixels below the cursor.
+        /// </summary>
+        internal Size ToolTipMousePos = Size.Empty;
         internal Control WatchedControl = null;
         public bool WatchMouse = false;
         private bool watchVisible = false;
