@@ -211,6 +211,41 @@ Public Class CommissionForm
 
     End Function
 
+    ''' <summary>
+    ''' Puts the commission's split details in the two grids laid out by the set-up: co-broker
+    ''' rows in the third-party grid, internal broker rows in the internal grid, each with its
+    ''' contact key in Name and HiddenContactUC, then masks the contacts the user may not see.
+    ''' </summary>
+    Private Sub PopulateGridex(ByVal Comm As ZallaLix.clsCommissions)
+        Dim cd As ZallaLix.clsCommissionDetails
+        Dim dt As DataTable
+        Dim row As DataRow
+
+        ThirdPartySplitsDataTable.Rows.Clear()
+        InternalSplitsDataTable.Rows.Clear()
+        For Each cd In Comm.CommissionDetailsCollection
+            If Val(cd.CommissionDetailsCommissionBreakDownTypeUC_FK) = FenriLio.Enums.eCommissionBreakdownTypes.eInternalBroker Then
+                dt = InternalSplitsDataTable
+            Else
+                dt = ThirdPartySplitsDataTable
+            End If
+            row = dt.NewRow
+            row("HiddenUC") = Val(cd.CommissionDetailsUC)
+            row("Name") = cd.CommissionDetailsContactUC_FK & ""
+            row("HiddenContactUC") = Val(cd.CommissionDetailsContactUC_FK)
+            row("Percent") = Val(cd.CommissionDetailsFeePercent)
+            row("$ Amount") = Val(cd.CommissionDetailsFeeAmount)
+            row("Notes") = cd.CommissionDetailsNotes & ""
+            row("Hidden_Restricted") = False
+            row("Hidden_EnteredValue") = Val(cd.CommissionDetailsEnteredValue)
+            dt.Rows.Add(row)
+        Next
+        gxThirdPartySplits.Refetch()
+        gxInternalSplits.Refetch()
+        Me.SetMaskedContactEntries(Me.gxThirdPartySplits, "Name")
+        Me.SetMaskedContactEntries(Me.gxInternalSplits, "Name")
+    End Sub
+
     Private Function SetupThirdPartyGridex()
         Dim sql As String
         Dim dtForValueList As DataTable

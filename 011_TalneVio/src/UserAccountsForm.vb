@@ -145,6 +145,28 @@ Partial Public Class UserAccountsForm
 
     End Sub
 
+    ''' <summary>
+    ''' Opens the selected user in the user form; an inactive user opens as such.
+    ''' </summary>
+    Private Sub EditUser()
+        Dim username As String = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexUsers, "Username", True, False) & ""
+        If username = "" Then Exit Sub
+        Dim frm As New UserForm
+        frm.OpenToEdit(Me, username, False, Not FenriLio.Functions.DataFormat.GetBooleanFromString(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexUsers, "Active User", True, False) & ""))
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected user once confirmed, then lists the users again.
+    ''' </summary>
+    Private Sub DeleteUser()
+        Dim username As String = TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexUsers, "Username", True, False) & ""
+        If username = "" Then Exit Sub
+        If TalneVio.Global.MsgBoxes.Delete() = MsgBoxResult.Yes Then
+            Call (New SRBusinessLogic.SRBLUserSecurity).DeleteUser(username)
+            InitializeControls()
+        End If
+    End Sub
+
     Private Sub gexUsers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gexUsers.DoubleClick
         ' Double-clicks on headers or empty grid area are ignored. Only a row, cell or row header
         ' opens the edit.
