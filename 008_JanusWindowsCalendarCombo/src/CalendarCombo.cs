@@ -908,7 +908,7 @@ namespace Janus.Windows.CalendarCombo
 								{
 									if(hover || dropped)
 									{
-										PaintHelper.DrawFlatBorder(e.Graphics,buttonsStyle.GetHotBorderPen(),ClientRectangle);
+										PaintHelper.DrawFlatBorder(e.Graphics,buttonsStyle.HoverBorderPen,ClientRectangle);
 									}
 									else
 									{
@@ -1033,8 +1033,8 @@ namespace Janus.Windows.CalendarCombo
 						// Pens, style resources and the Office renderer live only for one paint
 						// and are recreated lazily on the next.
 						ReleaseFlatBorderPen();
-						controlStyle.ReleaseResources();
-						buttonsStyle.ReleaseResources();
+						controlStyle.DisposeResources();
+						buttonsStyle.DisposeResources();
 						if(officeColors!=null)
 						{
 							officeColors.ReleaseResources();officeColors=null;

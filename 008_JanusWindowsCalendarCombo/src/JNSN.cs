@@ -147,7 +147,7 @@ namespace Janus.Windows.CalendarCombo
 			if (rightToLeft)
 				sf.FormatFlags |= StringFormatFlags.DirectionRightToLeft;
 
-			g.DrawString(sName, fName, style.GetTextBrush(), rect, sf);
+			g.DrawString(sName, fName, style.ControlTextBrush, rect, sf);
 		}
 
 		// The members CalendarCombo calls: the button's area and its pressed and hot (selected) state.

@@ -101,17 +101,7 @@ namespace Janus.Windows.CalendarCombo
 			get { return HoverBorderPen; }
 		}
 
-		internal Pen GetHotBorderPen()
-		{
-			return HoverBorderPen;
-		}
-
 		internal Brush TextBrush()
-		{
-			return ControlTextBrush;
-		}
-
-		internal Brush GetTextBrush()
 		{
 			return ControlTextBrush;
 		}
@@ -132,11 +122,6 @@ namespace Janus.Windows.CalendarCombo
 		{
 			DisposeResources();
 			UpdateFormatStyles();
-		}
-
-		internal void ReleaseResources()
-		{
-			DisposeResources();
 		}
 
 		internal void Dispose()
