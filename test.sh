@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Builds every part (TalneVio.slnx) and runs every test project (*/tests/*.Tests.*proj) with
+# Builds every part (TalneVio.slnx) and runs every test project the solution holds (*/tests/*.Tests.*proj) with
 # xunit.runner.console under Mono. Starts what the tests need: Xvfb where there is no display,
 # and the SQL Server stand-in (stubs/SqlServer) with the installed database once they are built.
 # Ends with the line 'N passed, N failed'.
