@@ -207,6 +207,13 @@ NextIteration:
         TalneVio.Global.Functions.Document.ViewDocumentFromUC(documentUC, FenriLio.PublicVariables.CurrentUserID)
     End Sub
 
+    ''' <summary>
+    ''' A click on a link cell opens the row's document, as Edit does.
+    ''' </summary>
+    Private Sub GridEX_LinkClicked(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+        Edit()
+    End Sub
+
     Private Sub EmailDocument_Click(ByVal sender As System.Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs)
         Dim documentUC As Long = Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "DocumentUC", True, False))
         If documentUC = 0 Then Exit Sub

@@ -490,6 +490,30 @@ Partial Public Class frmReportWizard
         progressBar.Value = ProgressBarValue
     End Sub
 
+    Private Sub StartProgressBar()
+        ProgressBarValue = 0
+        progressBar.Value = 0
+        progressBar.Visible = True
+        Timer1.Enabled = True
+    End Sub
+
+    Private Sub EndProgressBar()
+        Timer1.Enabled = False
+        progressBar.Value = 0
+        progressBar.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The report viewer stops the bar while it waits on the user (a file or name dialog).
+    ''' </summary>
+    Public Sub PauseProgressBar()
+        Timer1.Enabled = False
+    End Sub
+
+    Public Sub ResumeProgressBar()
+        Timer1.Enabled = True
+    End Sub
+
 #Region "Check all / uncheck all"
     Private Sub cmdCheckAllType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckAllType.Click
         GridEx.CheckAllInGridex(grdTypes, "Include?")
