@@ -849,7 +849,7 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidEnumArgumentException();
 				}
 
-				// Empty passes IsDefined and is stored as Expanded. M() runs only on an actual
+				// Empty passes IsDefined and is stored as Expanded. RebuildRowTree() runs only on an actual
 				// change.
 				if ( value == GroupMode.Empty )
 				{
@@ -859,7 +859,7 @@ namespace Janus.Windows.TimeLine
 				if ( defaultGroupMode != value )
 				{
 					defaultGroupMode = value;
-					ProcessFilter();
+					RebuildRowTree();
 				}
 			}
 		}

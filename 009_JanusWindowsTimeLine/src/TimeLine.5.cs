@@ -272,7 +272,7 @@ namespace Janus.Windows.TimeLine
                 if (groupMode != value)
                 {
                     groupMode = value;
-                    ProcessFilter();
+                    RebuildRowTree();
                 }
             }
         }

@@ -1008,7 +1008,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void DrawTimeline(Graphics graphics)
 		{
-			base.c(true);
+			base.ShowHorizontalScroll = true;
 			ComputeDateTierCoordinates();
 			if (visibleRows != null && visibleRows.Count > 0)
 			{
@@ -1057,8 +1057,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = (120 + numOfIntervals / 2) * 11;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
@@ -1072,8 +1072,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = (120 + numOfIntervals / 2) * 11;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
@@ -1089,8 +1089,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = (77 + numOfIntervals / 2) * 11;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
@@ -1106,8 +1106,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = 12 + numOfIntervals / 2;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 24 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 
@@ -1123,8 +1123,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = (23 + numOfIntervals / 2) * 11;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
@@ -1136,8 +1136,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = 12 + numOfIntervals / 2;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 24 + numOfIntervals, ClientRectangle.Width / 300, horizontalScrollValue);
 					if (upperDateMiddle.Year != firstDate.Year)
@@ -1157,8 +1157,8 @@ namespace Janus.Windows.TimeLine
 					if (horizontalScrollValue == -1)
 					{
 						horizontalScrollValue = (41 + numOfIntervals / 2) * 11;
-						base.HScroll.c(11);
-						base.HScroll.g(11);
+						base.HScroll.SmallChange = 11;
+						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
@@ -1190,14 +1190,14 @@ namespace Janus.Windows.TimeLine
 
 
 
-			// base.c is turned off only when the whole MinDate..MaxDate span is already in view.
+			// ShowHorizontalScroll is turned off only when the whole MinDate..MaxDate span is already in view.
 			if (FirstDate <= MinDate && lastDate >= MaxDate)
 			{
-				base.c(false);
+				base.ShowHorizontalScroll = false;
 			}
 			else
 			{
-				base.c(true);
+				base.ShowHorizontalScroll = true;
 			}
 
 			// visibleStartPixel and visibleEndPixel bound the visible range in intervals from MinDate;
@@ -1459,6 +1459,16 @@ namespace Janus.Windows.TimeLine
 				return (firstDate - AddIntervals(firstDate, -1)).TotalSeconds;
 			}
 			return secondsPerPixel;
+		}
+
+		/// <summary>
+		/// The row tree is built again from the items on the next paint, as after items were
+		/// added, changed or removed or the group mode changed.
+		/// </summary>
+		private void RebuildRowTree()
+		{
+			needToFillData = true;
+			ProcessFilter();
 		}
 
 		/// <summary>

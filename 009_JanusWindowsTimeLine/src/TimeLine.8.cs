@@ -39,7 +39,7 @@ namespace Janus.Windows.TimeLine
 						this.internalDataTable.Columns.Remove(field.DataMember);
 						return;
 					case EditType.Clear:
-						this.v();
+						this.AddInternalDataTable();
 						return;
 					default:
 						return;
@@ -113,7 +113,7 @@ namespace Janus.Windows.TimeLine
 			{
 				return true;
 			}
-			if (this.TimescaleTiers == TimescaleTiers.NoTier)
+			if (this.TimescaleTiers == TimescaleTiers.OneTier)
 			{
 				return true;
 			}
@@ -212,7 +212,7 @@ namespace Janus.Windows.TimeLine
 			{
 				case EditType.Add:
 					// Only adds coming from this.items are checked against FilterConditionApplied and
-					// passed to layoutItems. Adds from other sources go straight to f.
+					// passed to layoutItems. Adds from other sources go straight to the row tree rebuild.
 					if (obj == this.items)
 					{
 						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.match(timeLineItem))
@@ -221,15 +221,15 @@ namespace Janus.Windows.TimeLine
 						}
 						this.layoutItems.InnerAdd(timeLineItem);
 					}
-					this.f(timeLineItem);
+					this.RebuildRowTree();
 					break;
 				case EditType.Change:
 				{
-					this.g(timeLineItem);
+					this.RebuildRowTree();
 					break;
 				}
 				case EditType.Remove:
-					this.e(timeLineItem);
+					this.RebuildRowTree();
 					if (obj == this.items)
 					{
 						this.layoutItems.InnerRemove(timeLineItem);
@@ -239,7 +239,7 @@ namespace Janus.Windows.TimeLine
 					break;
 				case EditType.Clear:
 					this.InPlaceEditItem = null;
-					this.ProcessFilter();
+					this.RebuildRowTree();
 					break;
 			}
 
@@ -273,7 +273,7 @@ namespace Janus.Windows.TimeLine
             if (this.Created && this.editingItem == null && !this.calendarDropped)
             {
                 base.OnMouseWheel(msgMouseWheelDelta);
-                if (this.hv)
+                if (this.m_HorizontalScrolling)
                 {
                     // h is taken from intervalWidth, so h / intervalWidth below is always 1. Each wheel event moves
                     // FirstDate by exactly one bottom-tier unit, whatever the notch count.
@@ -314,7 +314,7 @@ namespace Janus.Windows.TimeLine
 
                     // horizontalScrollValue is resynced to the horizontal bar after the date moves, so a later
                     // ThumbTrack does not apply the same distance again.
-                    base.HScroll.p();
+                    base.HScroll.Invalidate();
                     this.horizontalScrollValue = base.HScroll.Value;
                 }
             }
@@ -481,11 +481,11 @@ namespace Janus.Windows.TimeLine
 		{
 			try
 			{
-				if (!this.ac())
+				if (!this.ValidateEdit())
 				{
 					switch (scrollCode)
 					{
-						// When ac() is false, codes 7, 8 and 12 put the horizontal bar back to horizontalScrollValue.
+						// When ValidateEdit() is false, codes 7, 8 and 12 put the horizontal bar back to horizontalScrollValue.
 						// Any other code puts the vertical bar back to topRow's row, or to 0 when
 						// there is no topRow.
 						case 7:
@@ -870,7 +870,7 @@ namespace Janus.Windows.TimeLine
 		/// </remarks>
 		public void EnsureVisible(TimeLineItem item)
 		{
-			this.ac();
+			this.ValidateEdit();
 			if (item == null)
 			{
 				return;
@@ -947,7 +947,7 @@ namespace Janus.Windows.TimeLine
 		/// </remarks>
 		public void EnsureVisible(System.DateTime date)
 		{
-			this.ac();
+			this.ValidateEdit();
 			int secondsForRowSwitch = 0;
 			if (this.groups.Count > 0)
 			{
@@ -1247,12 +1247,12 @@ namespace Janus.Windows.TimeLine
 			}
 			set
 			{
-				// Only a real change repaints and calls base.i().
+				// Only a real change repaints and calls base.InvalidateAreasStyle.
 				if (this.isThemed != value)
 				{
 					this.isThemed = value;
 					base.Invalidate();
-					base.i();
+					base.InvalidateAreasStyle(ThemedArea.Border);
 				}
 			}
 		}
@@ -1288,7 +1288,7 @@ namespace Janus.Windows.TimeLine
 					}
 					this.dragHelper = new HeaderPainter(bitmapPen, bitmapPenNoFocusRectangle, SystemColors.ControlText);
 				}
-				return this.dragHelper.GetTabColorPen(this.a(ThemedArea.Border));
+				return this.dragHelper.GetTabColorPen(this.GetVisualStyle(ThemedArea.Border));
 			}
 			else
 			{
@@ -1363,7 +1363,7 @@ namespace Janus.Windows.TimeLine
 				}
 
 				// Draw the background image first.
-				this.a(e.Graphics, this.ClientRectangle, this.BackgroundImage, e.ClipRectangle, this.firstDate, this.intervalWidth, (int)this.columnWidth);
+				this.PaintBackground(e.Graphics, this.ClientRectangle, this.BackgroundImage, e.ClipRectangle, this.firstDate, this.intervalWidth, (int)this.columnWidth);
 
 				StringFormat trimFormat = new StringFormat();
 				trimFormat.FormatFlags = trimFormat.FormatFlags | StringFormatFlags.NoWrap;
@@ -1379,10 +1379,10 @@ namespace Janus.Windows.TimeLine
 				if (this.GridLines != GridLines.None)
 				{
 					// Draw the grid.
-					this.a(e.Graphics, this.ClientRectangle);
+					this.DrawGrid(e.Graphics, this.ClientRectangle);
 				}
 				// Draw the elements of the TimeLine.
-				this.a(e.Graphics, e.ClipRectangle, trimFormat);
+				this.CreateExtraBuffer(e.Graphics, trimFormat, e.ClipRectangle);
 				Region original = e.Graphics.Clip;
 				Region clientHeaderAreaChecked = new Region(new Rectangle(client.Left, client.Top, client.Width, client.Height + 1));
 				e.Graphics.Clip = clientHeaderAreaChecked;
@@ -1402,7 +1402,7 @@ namespace Janus.Windows.TimeLine
 					}
 					this.a(e.Graphics, this.TopTier, this.firstDate, this.TopTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
 				}
-				if (this.TimescaleTiers != TimescaleTiers.NoTier)
+				if (this.TimescaleTiers != TimescaleTiers.OneTier)
 				{
 					isFaded = this.showWeekNumbers;
 					// The middle tier is unfaded when the bottom tier is weeks. Its last argument
@@ -1433,7 +1433,7 @@ namespace Janus.Windows.TimeLine
 
 				clientHeaderAreaChecked = new Region(new Rectangle(clientLeftJumpAhead, base.Margin + client.Top + 1, this.ClientRectangle.Width - clientLeftJumpAhead, this.ClientRectangle.Height - base.Margin));
 				e.Graphics.Clip = clientHeaderAreaChecked;
-				this.a(e.Graphics, trimFormat, e.ClipRectangle);
+				this.CreateBuffers(e.Graphics, trimFormat, e.ClipRectangle);
 
 				clientHeaderAreaChecked.Dispose();
 				clientHeaderAreaChecked = null;
@@ -1492,14 +1492,14 @@ namespace Janus.Windows.TimeLine
 				this.collapsedGroupImage = null;
 			}
 
-			this.hs.m();
+			this.ScrollBarStyle.ResetState2();
 		}
 
 		/// <exclude/>
 		protected override void OnClientResize()
 		{
-			// ac() runs before the items are invalidated for the new size.
-			this.ac();
+			// ValidateEdit() runs before the items are invalidated for the new size.
+			this.ValidateEdit();
             
             this.InvalidateItems();
             
