@@ -356,6 +356,50 @@ Public Class ProcessingScheduleForm
     End Sub
 
     ''' <summary>
+    ''' Lays the grid out (SetupGridEx) and fills it from ProcSchedCol, one row per schedule item,
+    ''' with the Hidden_MarkToSave column that CellUpdated sets on an edited row.
+    ''' </summary>
+    Private Sub FillProcScheduleCollectionForm()
+        Try
+            Dim curProcSchedule As clsDealProcSchedule
+            Dim row As DataRow
+            SetupGridEx()
+            If Not Me.ProcScheduleColDataTable.Columns.Contains("Hidden_MarkToSave") Then Me.ProcScheduleColDataTable.Columns.Add("Hidden_MarkToSave")
+            For Each curProcSchedule In Me.ProcSchedCol
+                row = Me.ProcScheduleColDataTable.NewRow
+                row("Hidden_DealProcScheduleUC") = ValueOrNull(curProcSchedule.DealProcScheduleUC)
+                row("Hidden_DealProcScheduleDealTypeUC_FK") = ValueOrNull(curProcSchedule.DealProcScheduleDealTypeUC_FK)
+                row("Hidden_DealProcScheduleRecordUC_FK") = ValueOrNull(curProcSchedule.DealProcScheduleRecordUC_FK)
+                row("Plan") = ValueOrNull(curProcSchedule.DealProcScheduleTemplate)
+                row("Completed") = ValueOrNull(curProcSchedule.DealProcScheduleCompleted)
+                row("Event") = ValueOrNull(curProcSchedule.DealProcScheduleEvent)
+                row("Docs or Emails") = ValueOrNull(curProcSchedule.DealProcScheduleEMailDocName)
+                row("Date") = ValueOrNull(curProcSchedule.DealProcScheduleDate)
+                row("Contact") = ValueOrNull(curProcSchedule.DealProcScheduleContactUC_FK)
+                row("Export Appt") = ValueOrNull(curProcSchedule.DealProcScheduleExportAppt)
+                row("Export To Do") = ValueOrNull(curProcSchedule.DealProcScheduleExportToDo)
+                row("Information") = ValueOrNull(curProcSchedule.DealProcScheduleComments)
+                row("Hidden_DealProcScheduleApptUC_FK") = ValueOrNull(curProcSchedule.DealProcScheduleApptUC_FK)
+                row("Hidden_DealProcScheduleToDoUC_FK") = ValueOrNull(curProcSchedule.DealProcScheduleToDoUC_FK)
+                row("Hidden_DealProcScheduleEMailDocUC_FK") = ValueOrNull(curProcSchedule.DealProcScheduleEMailDocUC_FK)
+                row("Hidden_DealProcScheduleEMailDocName") = ValueOrNull(curProcSchedule.DealProcScheduleEMailDocName)
+                Me.ProcScheduleColDataTable.Rows.Add(row)
+            Next
+            Me.gexProcSchedule.Refetch()
+        Catch ex As Exception
+            TalneVio.Global.ErrorHandling.HandleError(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An empty field of the item stays empty (DBNull) in the typed column.
+    ''' </summary>
+    Private Shared Function ValueOrNull(ByVal value As String) As Object
+        If value & "" = "" Then Return DBNull.Value
+        Return value
+    End Function
+
+    ''' <summary>
     ''' Rebuilds ProcSchedCol from the grid's DataTable rather than merging. A row whose
     ''' Hidden_DealProcScheduleUC is blank or 0 is treated as new: it gets entered stamps and is
     ''' always marked to save. Any other row is reloaded by key, stamped as modified, and marked to
