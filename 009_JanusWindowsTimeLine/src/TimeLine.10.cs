@@ -79,14 +79,14 @@ namespace Janus.Windows.TimeLine
 				selectedItems.Clear();
 
 				b(
-				a( firstDate, MiddleTier.Interval, MiddleTier.Count ) );
+				Floor(firstDate, MiddleTier.Interval, MiddleTier.Count) );
 			}
 			else if ( zone == FocusZone.TopTierScale )
 			{
 				mouseIsDown = false;
 				selectedItems.Clear();
 
-				b( a( firstDate, TopTier.Interval, TopTier.Count ) );
+				b( Floor(firstDate, TopTier.Interval, TopTier.Count) );
 			}
 			else if ( zone == FocusZone.Items )
 			{
@@ -101,10 +101,10 @@ namespace Janus.Windows.TimeLine
 					RowInfo row = topRow;
 					if ( row.RowType != RowType.Group )
 					{
-						// focusedRow takes the non-group row before g() replaces it. If g() yields null,
+						// focusedRow takes the non-group row before GetPreviousGroup() replaces it. If it yields null,
 						// the fallback call is made and the method returns before base.Invalidate.
 						focusedRow = row;
-						row = g();
+						row = GetPreviousGroup();
 
 						if ( row == null )
 						{
@@ -133,7 +133,7 @@ namespace Janus.Windows.TimeLine
 			else if ( zone == FocusZone.BottomTierScale )
 			{
 				mouseIsDown = false; 
-				b( a( firstDate, BottomTier.Interval, BottomTier.Count ) );
+				b( Floor(firstDate, BottomTier.Interval, BottomTier.Count) );
 			}
 			base.Invalidate();
 		}
@@ -182,7 +182,7 @@ namespace Janus.Windows.TimeLine
 		private void d( bool activate )
 		{
 			dropDownCalendar.a( b( ThemedArea.DropDownCalendar ) );
-			dropDownCalendar.a( a( ThemedArea.DropDownCalendar ) );
+			dropDownCalendar.a( GetVisualStyle(ThemedArea.DropDownCalendar) );
 			dropDownCalendar.b( FirstDayOfWeek );
 
 			Rectangle r = ClientRectangle;
@@ -285,7 +285,7 @@ namespace Janus.Windows.TimeLine
 			if ( roundDate )
 			{
 				// Rounding is applied after e(x), using BottomTier's Interval and Count.
-				date = this.a( date, BottomTier.Interval, BottomTier.Count );
+				date = this.Floor(date, BottomTier.Interval, BottomTier.Count);
 			}
 
 			return date;

@@ -352,7 +352,7 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 			Pen pen = new Pen(gridLineColor);
-			bool areaIsThemed = IsThemed(ThemedArea.GridLines);
+			bool areaIsThemed = ShouldApplyTheme(ThemedArea.GridLines);
 			// Without dragHelper there is nothing to take themed colors from, so the plain pen is used.
 			if (areaIsThemed == true && dragHelper == null)
 			{
@@ -417,8 +417,8 @@ namespace Janus.Windows.TimeLine
 			int rowTop = Margin + this.ClientRectangle.Top + 1;
 			int startingY = rowTop;
 			RowInfo previousRow = null;
-			bool groupRowIsThemed = IsThemed(ThemedArea.GroupRows);
-			bool rowHeaderIsThemed = IsThemed(ThemedArea.RowHeader);
+			bool groupRowIsThemed = ShouldApplyTheme(ThemedArea.GroupRows);
+			bool rowHeaderIsThemed = ShouldApplyTheme(ThemedArea.RowHeader);
 			TimeLineFormatStyle defaultRowHeaderStyle = new TimeLineFormatStyle(
 				rowHeadersFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 

@@ -101,7 +101,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (timeLineFormatStyle2.BackgroundImage != null)
 					{
-						this.a(graphics, rectangle5, timeLineFormatStyle2.BackgroundImage, timeLineFormatStyle2.BackgroundImageDrawMode, rectangle4);
+						this.DrawBackgroundImage(graphics, rectangle5, timeLineFormatStyle2.BackgroundImage, timeLineFormatStyle2.BackgroundImageDrawMode, rectangle4);
 					}
 					timeLineFormatStyle2.ResetCache();
 				}
@@ -132,7 +132,7 @@ namespace Janus.Windows.TimeLine
 				}
 				if (formatStyle2.BackgroundImage != null)
 				{
-					this.a(graphics, rect2, formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, colClipRectangle);
+					this.DrawBackgroundImage(graphics, rect2, formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, colClipRectangle);
 				}
 			}
 			// The top border is drawn only when jnsq2 is passed; the bottom border is always
@@ -717,7 +717,7 @@ namespace Janus.Windows.TimeLine
 					}
 					this.dragHelper = new HeaderPainter(image, bitmap2, SystemColors.ControlText);
 				}
-				if (this.a(area) == VisualStyle.Office2003)
+				if (this.GetVisualStyle(area) == VisualStyle.Office2003)
 				{
 					ab = new LinearGradientBrush(clipRectangle, this.dragHelper.tabColor4, this.dragHelper.tabColor5, 90f);
 				}
@@ -738,7 +738,7 @@ namespace Janus.Windows.TimeLine
 				}
 				if (formatStyle.BackgroundImage != null)
 				{
-					this.a(graphics, System.Drawing.Rectangle.Ceiling(clipRectangle), formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, bounds);
+					this.DrawBackgroundImage(graphics, System.Drawing.Rectangle.Ceiling(clipRectangle), formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, bounds);
 				}
 			}
 			// A selection start of DateTime.MinValue means nothing is selected, so no highlight is
@@ -770,7 +770,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
 					{
-						this.a(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, bounds);
+						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, bounds);
 					}
 					if (formatStyle2 != null)
 					{
@@ -782,7 +782,7 @@ namespace Janus.Windows.TimeLine
 			Pen pen = null;
 			if (flag)
 			{
-				VisualStyle style = this.a(area);
+				VisualStyle style = this.GetVisualStyle(area);
 				pen = this.dragHelper.GetTabColorPen(style);
 			}
 			else
@@ -811,7 +811,7 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(this.BottomTier.FormatStyle);
 			TimeLineFormatStyle formatStyle2 = null;
-			VisualStyle style = this.a(ThemedArea.LowerTierScale);
+			VisualStyle style = this.GetVisualStyle(ThemedArea.LowerTierScale);
 			if (flag)
 			{
 				if (style == VisualStyle.Office2003)
@@ -833,7 +833,7 @@ namespace Janus.Windows.TimeLine
 			}
 			if (formatStyle.BackgroundImage != null)
 			{
-				this.a(graphics, rectangle, formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, clipRectangle);
+				this.DrawBackgroundImage(graphics, rectangle, formatStyle.BackgroundImage, formatStyle.BackgroundImageDrawMode, clipRectangle);
 			}
 			if (this.selectedRange.Start != DateTime.MinValue)
 			{
@@ -861,7 +861,7 @@ namespace Janus.Windows.TimeLine
 					}
 					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
 					{
-						this.a(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, clipRectangle);
+						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, clipRectangle);
 					}
 					if (formatStyle2 != null)
 					{
@@ -1028,7 +1028,7 @@ namespace Janus.Windows.TimeLine
 			System.Drawing.Font font1 = this.BottomTier.Font;
 			int num2 = this.BottomTier.Count;
 			Pen pen = null;
-			VisualStyle style = this.a(ThemedArea.LowerTierScale);
+			VisualStyle style = this.GetVisualStyle(ThemedArea.LowerTierScale);
 			if (drawNewTimes)
 			{
 				pen = this.dragHelper.GetTabColorPen(style);

@@ -130,7 +130,7 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// Border is left to the base class and followed by K(). Other areas get their theme from
-        /// a(invalidArea), and areas with no case here are only repainted.
+        /// GetVisualStyle(invalidArea), and areas with no case here are only repainted.
         /// </summary>
         internal override void InvalidateAreasStyle(ThemedArea invalidArea)
         {
@@ -140,7 +140,7 @@ namespace Janus.Windows.TimeLine
                 RebuildRows();
                 return;
             }
-            VisualStyle theme = a(invalidArea);
+            VisualStyle theme = GetVisualStyle(invalidArea);
             switch (invalidArea)
             {
                 case ThemedArea.LowerTierScale:

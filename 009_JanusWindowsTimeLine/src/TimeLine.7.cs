@@ -771,22 +771,22 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal float MeasureString(Graphics g, string text, TimeLineItem record, StringFormat stringFormat, TimeLineFormatStyle formatStyle)
 		{
-			// FixedWidth ignores text and images and always returns MinItemWidth.
-			if (GetItemSizeMode() == ItemSizeMode.FixedWidth)
+			// DurationBased ignores text and images and always returns MinItemWidth.
+			if (GetItemSizeMode() == ItemSizeMode.DurationBased)
 			{
 				return minItemWidth;
 			}
 			float width = 0;
 
 			//compute image
-			width += s(record);
+			width += GetImageWidth(record);
 			if (width > 0)
 			{
 				width += 2;
 			}
 
 			TimeLineFormatStyle currentStyle = formatStyle;
-			if (!record.FormatStyle.b())
+			if (!record.FormatStyle.IsResourceEmpty())
 			{
 				currentStyle = currentStyle.Override(record.FormatStyle);
 			}
@@ -795,12 +795,12 @@ namespace Janus.Windows.TimeLine
 			//Finding matching styles:											
 			foreach (TimeLineFormatCondition condition in formatConditions)
 			{
-				if (condition.Enabled && condition.a(record))
+				if (condition.Enabled && condition.IsValid(record))
 				{
 					//Compute imageIndex
 					if (condition.ImageIndex != -1 && width == 0)
 					{
-						ImageList im = ag();
+						ImageList im = ImageListToUse;
 
 						if (condition.ImageIndex < im.Images.Count)
 						{
@@ -935,7 +935,7 @@ namespace Janus.Windows.TimeLine
 						selectedRange.End = selectedRange.End.Date.AddDays(1);
 					}
 				}
-				a(g);
+				CalculateInitialTimeLineMeasures(g);
 				switch (BottomTier.Interval)
 				{
 					case TimeLineInterval.Hour:
@@ -1175,17 +1175,17 @@ namespace Janus.Windows.TimeLine
 			// Determine the last DateTime shown on the TimeLine
 			if (BottomTier.Interval == TimeLineInterval.Year)
 			{
-				a(firstDate.AddYears((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
+				OnLastDateChanged(firstDate.AddYears((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
 			}
 			else if (BottomTier.Interval == TimeLineInterval.Month)
 			{
-				a(firstDate.AddMonths((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
+				OnLastDateChanged(firstDate.AddMonths((int)((float)ClientRectangle.Width / (float)intervalWidth * BottomTier.Count) + 1));
 			}
 			else
 			{
 				// Ends one interval past the right edge: width 800, intervalWidth 100 and secondsPerPixel 3600 give
 				// 8*3600 + 3600 = 32400 s, nine hours past firstDate.
-				a(firstDate.AddSeconds((float)((float)ClientRectangle.Width / (float)intervalWidth) * secondsPerPixel + secondsPerPixel));
+				OnLastDateChanged(firstDate.AddSeconds((float)((float)ClientRectangle.Width / (float)intervalWidth) * secondsPerPixel + secondsPerPixel));
 			}
 
 
@@ -1206,12 +1206,12 @@ namespace Janus.Windows.TimeLine
 
 			LayoutItems();
 
-			if (ad() != null && itemEditor != null)
+			if (InPlaceEditItem != null && itemEditor != null)
 			{
 				Rectangle rectangle1 = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
 				// The editor's left edge may not enter the row header indent for its level. it and
 				// iu record whether the left or right edge was cut.
-				int num3 = ClientRectangle.Left + groupIndent * editingItem.a() + 1;
+				int num3 = ClientRectangle.Left + groupIndent * editingItem.GroupIndex + 1;
 				if (rectangle1.X < num3)
 				{
 					int num4 = num3 - rectangle1.X;

@@ -631,7 +631,7 @@ namespace Janus.Windows.TimeLine
 							break;
 						}
 					}
-					else if (item.a(currentItem))
+					else if (item.IsDescendant(currentItem))
 					{
 						isCurrentItemParent = true;
 					}
@@ -707,7 +707,7 @@ namespace Janus.Windows.TimeLine
 							break;
 						}
 					}
-					else if (item.a(currentItem))
+					else if (item.IsDescendant(currentItem))
 					{
 						isCurrentItemParent = true;
 					}
@@ -727,7 +727,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// An item starting exactly at dateVisibleFirst is skipped if it is the
 							// firstIndex item or its d() is at or past lastIndex.
-							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.d() >= lastIndex)))
+							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.Lane >= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime < itemTemp.StartTime)
 								{
@@ -750,9 +750,9 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					// When nothing is found, the area from g() is used instead.
+					// When nothing is found, the area from GetPreviousGroup() is used instead.
 					this.focusedItem = null;
-					this.focusedRow = this.g();
+					this.focusedRow = this.GetPreviousGroup();
 					if (this.focusedRow != null)
 					{
 						this.b(this.focusedRow);
@@ -800,7 +800,7 @@ namespace Janus.Windows.TimeLine
 							break;
 						}
 					}
-					else if (item.a(currentItem))
+					else if (item.IsDescendant(currentItem))
 					{
 						isCurrentItemParent = true;
 					}
@@ -820,7 +820,7 @@ namespace Janus.Windows.TimeLine
 						{
 							// Same tie rule as FindPreviousItem, but with d() at or before
 							// lastIndex.
-							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.d() <= lastIndex)))
+							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.Lane <= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime > itemTemp.StartTime)
 								{
@@ -851,7 +851,7 @@ namespace Janus.Windows.TimeLine
 					else
 					{
 						this.focusedItem = null;
-						this.focusedRow = this.g();
+						this.focusedRow = this.GetPreviousGroup();
 						if (this.focusedRow != null)
 						{
 							this.b(this.focusedRow);
@@ -922,7 +922,7 @@ namespace Janus.Windows.TimeLine
 		{
 			foreach (RowNode itemCurrent in itemsFrom)
 			{
-				if (itemCurrent.a() != null)
+				if (itemCurrent.Record != null)
 				{
 					RowNode itemResult = this.FindItemNode(itemCurrent.Children, item);
 					if (itemResult == null)
@@ -979,7 +979,7 @@ namespace Janus.Windows.TimeLine
 
 		private void ScrollIntoView(RowNode itemUtilizer)
 		{
-			if (itemUtilizer.a() == null)
+			if (itemUtilizer.Record == null)
 			{
 				return;
 			}
@@ -987,7 +987,7 @@ namespace Janus.Windows.TimeLine
 			RowNode currentUtilizingItem;
 			// Every collapsed ancestor is expanded. t(), H() and Invalidate run once, and only if
 			// something was expanded.
-			for (currentUtilizingItem = itemUtilizer.a(); currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.a())
+			for (currentUtilizingItem = itemUtilizer.ParentNode; currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.ParentNode)
 			{
 				if (!currentUtilizingItem.Expanded)
 				{
@@ -1004,7 +1004,7 @@ namespace Janus.Windows.TimeLine
 
 			// Scrolls the shortest distance that shows the row. At position 10 with 5 rows visible
 			// (10 to 14), row 17 sets the position to 17 + 1 − 5 = 13.
-			int itemRow = itemUtilizer.a().b() + itemUtilizer.a().d();
+			int itemRow = itemUtilizer.Record.FirstRow + itemUtilizer.Record.Lane;
 			if (base.VScroll.Value + base.VScroll.LargeChange < itemRow + 1)
 			{
 				base.VScroll.Value = itemRow + 1 - base.VScroll.LargeChange;
@@ -1017,9 +1017,9 @@ namespace Janus.Windows.TimeLine
 			int secondsForRowSwitch = 0;
 			// The offset uses the item's own group depth rather than all of groups. At depth 0, only
 			// rowHeaderWidth counts, and only when ShowLastGroupAsRowHeader is on.
-			if (itemUtilizer.a().a() > 0)
+			if (itemUtilizer.Record.GroupIndex > 0)
 			{
-				secondsForRowSwitch = (int)((float)(this.groupIndent * itemUtilizer.a().a()) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				secondsForRowSwitch = (int)((float)(this.groupIndent * itemUtilizer.Record.GroupIndex) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
 				if (this.showLastGroupAsRowHeader)
 				{
 					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
@@ -1094,7 +1094,7 @@ namespace Janus.Windows.TimeLine
 							break;
 						}
 					}
-					else if (item.a(currentItem))
+					else if (item.IsDescendant(currentItem))
 					{
 						isCurrentItemParent = true;
 					}
