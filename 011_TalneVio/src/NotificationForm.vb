@@ -769,16 +769,16 @@ Public Class NotificationForm
         ' The unit comes from the combo text and the count from the item value. For example, "2
         ' weeks" adds 2 * 7 = 14 days to now, and "30 minutes" adds 30 minutes.
         If timestring Like "*minute*" Then
-            newdate = DateAdd(DateInterval.Minute, timetoadd, Functions.Dates.GetNow(""))
+            newdate = DateAdd(DateInterval.Minute, timetoadd, CDate(Functions.Dates.GetNow("")))
         ElseIf timestring Like "*hour*" Then
-            newdate = DateAdd(DateInterval.Hour, timetoadd, Functions.Dates.GetNow(""))
+            newdate = DateAdd(DateInterval.Hour, timetoadd, CDate(Functions.Dates.GetNow("")))
         ElseIf timestring Like "*day*" Then
-            newdate = DateAdd(DateInterval.Day, timetoadd, Functions.Dates.GetNow(""))
+            newdate = DateAdd(DateInterval.Day, timetoadd, CDate(Functions.Dates.GetNow("")))
         ElseIf timestring Like "*week*" Then
             ' Only the day interval is used for weeks, so the count is turned into days first: 2
             ' weeks becomes 14.
             timetoadd = timetoadd * 7
-            newdate = DateAdd(DateInterval.Day, timetoadd, Functions.Dates.GetNow(""))
+            newdate = DateAdd(DateInterval.Day, timetoadd, CDate(Functions.Dates.GetNow("")))
         End If
         dsn.SnoozeNofitication(notificationuc, newdate)
 

@@ -301,7 +301,7 @@ SkipTest:
                 str1 = Replace( _
                     Expression:=str1, _
                     Find:=char1, _
-                    Replace:="")
+                    Replacement:="")
             Next I
             '  Show the remaining characters.
             Return str1
