@@ -105,10 +105,6 @@ namespace Janus.Windows.GridEX
             return Find(Layouts);
         }
 
-        /// <summary>A new layout holding the grid's present state.</summary>
-        public GridEXLayout GetLayout() =>
-            new GridEXLayout { grid = this, LayoutString = GetLayoutString(), DataSource = dataSource, DataMember = dataMember, Key = currentLayout?.Key ?? "" };
-
         private static readonly string[] columnProps =
             { "Caption", "DataMember", "Key", "Position", "Visible", "Width", "EditType", "ColumnType", "FormatString", "ShowInFieldChooser", "Bound", "ImageIndex" };
         private static readonly string[] gridProps =
