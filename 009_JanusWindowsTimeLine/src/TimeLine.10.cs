@@ -849,9 +849,9 @@ namespace Janus.Windows.TimeLine
 					throw new InvalidEnumArgumentException();
 				}
 
-				// Empty passes IsDefined and is stored as Expanded. RebuildRowTree() runs only on an actual
+				// Default passes IsDefined and is stored as Expanded. RebuildRowTree() runs only on an actual
 				// change.
-				if ( value == GroupMode.Empty )
+				if ( value == GroupMode.Default )
 				{
 					value = GroupMode.Expanded;
 				}

@@ -202,7 +202,7 @@ namespace Janus.Windows.TimeLine
 		private void PaintItemBackground(System.Drawing.Graphics g, TimeLineItem currentItem, TimeLineFormatStyle tlfsItem, 
 			Rectangle viewRectangle)
 		{
-			Rectangle rItemBounds = currentItem.proposedLayoutRectangle;
+			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.proposedLayoutRectangle);
 			Brush b = tlfsItem.GetBackColorBrush(rItemBounds);
             
 
@@ -263,7 +263,7 @@ namespace Janus.Windows.TimeLine
 			}
 			// The item bar is painted only for items with a positive Duration and only while showItemsDurationBar
 			// is set.
-			if (currentItem.Duration > 0 && showItemsDurationBar)
+			if (currentItem.Duration > TimeSpan.Zero && showItemsDurationBar)
 			{
 				PaintItemBackground(g, currentItem, tlfsItemBar, viewRectangle);
 			}
@@ -300,7 +300,7 @@ namespace Janus.Windows.TimeLine
 
 			if (showLabel && currentItem.HasCaption && defaultItemLocation.Width > 0)
 			{
-				caption = GetItemCaption(currentItem);
+				caption = GenerateItemText(currentItem);
 				if (foreColorBrush != null)
 				{
 					// When the caption would start left of the visible limit, it is clipped to
@@ -689,7 +689,7 @@ namespace Janus.Windows.TimeLine
 			{
 				buttonLocation = new Rectangle(0, 0, 16, 16);
 			}
-			else if (appearance == Appearance.Office2003)
+			else if (appearance == Appearance.Flat)
 			{
 				buttonLocation = new Rectangle(0, 0, 11, 11);
 			}
@@ -734,7 +734,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if (isThemed == false)
 				{
-					if (appearance == Appearance.Office2003)
+					if (appearance == Appearance.Flat)
 					{
 						// Example: an 11 pixel Office2003 button grows to 12, shrinks to 6 and
 						// ends at 5. A 10 pixel button grows to 11 and ends at 7.
@@ -846,7 +846,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// For a record row, the search climbs to its parent's row info before matching the
 				// group at the last level.
-				RowInfo parentRow = GetRowInfo(item.ParentRow);
+				RowInfo parentRow = GetRowOfItem(item);
 				if (parentRow != null && parentRow.RowType == RowType.Record && parentRow.Parent != null)
 				{
 					parentRow = parentRow.Parent;
@@ -1087,25 +1087,25 @@ namespace Janus.Windows.TimeLine
 			{
 				inInit = false;
 				
-				SetDataEvent(
+				SetDataBinding(
 					this.dataSource,
 					this.dataMember,
 					true);
 
-				currentLayout = this.layouts.ActiveLayout() as TimeLineLayout;
+				currentLayout = this.layouts.ValidationLayout();
 
 				// The active layout is reapplied only when it is a different object from defaultLayout.
 				if ((currentLayout != null) && (currentLayout != defaultLayout))
 				{
-					currentLayout.AllowRemove = true;
-					currentLayout.SaveData(this);
-					LoadLayout();
+					currentLayout.AllowEdit = true;
+					currentLayout.SetControl(this);
+					UpdateLayout();
 				}
-				// Runs after LoadLayout, so the view is built with the loaded layout in place.
-				this.InitializeView();
+				// Runs after UpdateLayout, so the view is built with the loaded layout in place.
+				this.InvalidateLayout();
 
 				OnLayoutLoad(System.EventArgs.Empty);
-				this.SetTimeScaleMode(timescaleTiers);
+				this.ValidateTimescales(timescaleTiers);
 			}
 		}
 

@@ -22,11 +22,11 @@ namespace Janus.Windows.TimeLine
 		/// by groupIndent pixels. With groupIndent = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
 		/// sits at x + 45.
 		/// </summary>
-		internal void a(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
+		internal void PaintGroupRow(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
 			object collection = jnsq.Node.Item;
 			int num = group.Index;
-			TimeLineGroupRow timeLineGroupRow = this.GetGroupRow(collection, num, jnsq.Parent);
+			TimeLineGroupRow timeLineGroupRow = jnsq.GroupRow;
 			
 			int num2 = rectangle.Left + this.groupIndent * num;
 			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
@@ -88,9 +88,9 @@ namespace Janus.Windows.TimeLine
 				{
 					Rectangle rectangle5 = rectangle4;
 					rectangle5.Width = rectangle.Width;
-					JNSP timescaleCollection = jnsq.Node.a().a();
+					TimeLineGroup timescaleCollection = jnsq.Node.Group;
 					TimeLineFormatStyle timeLineFormatStyle2 = formatStyle;
-					if (!timescaleCollection.FormatStyle.c())
+					if (!timescaleCollection.FormatStyle.IsResourceEmpty())
 					{
 						timeLineFormatStyle2 = timeLineFormatStyle2.Override(timescaleCollection.FormatStyle);
 					}
@@ -152,7 +152,7 @@ namespace Janus.Windows.TimeLine
 			{
 				return;
 			}
-			Image image = this.b(timeLineGroupRow);
+			Image image = this.GetImageByGroupRow(timeLineGroupRow);
 			if (image != null)
 			{
 				Size size = image.Size;
@@ -174,7 +174,7 @@ namespace Janus.Windows.TimeLine
 			{
 				timeLineFormatStyle.ForeColor = this.ForeColor;
 			}
-			this.a(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.Expanded, false, isGroupSelected, jnsq.Pressed);
+			this.DrawExpanderButton(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.Expanded, false, isGroupSelected, jnsq.Pressed);
 			formatStyle2.ResetCache();
 			timeLineFormatStyle.ResetCache();
 		}
@@ -488,7 +488,7 @@ namespace Janus.Windows.TimeLine
 				baseTime = time;
 				if (drawNewTimes && this.dropDownNavigator)
 				{
-					hs.a(graphics, zero, formatStyle.GetActualColor(this.ForeColor));
+					this.ScrollBarStyle.DrawFlatBorder(graphics, zero, formatStyle.GetActualColor(this.ForeColor));
 				}
 			}
 			while (num < rectangle.Right);
@@ -648,7 +648,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private RectangleF a(Rectangle r)
 		{
-			double num = ((this.a(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
+			double num = ((this.DateTimeToPixelX(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
 			double num2 = 0.0;
 			if (this.BottomTier.Interval == TimeLineInterval.Year)
 			{

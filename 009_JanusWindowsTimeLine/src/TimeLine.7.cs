@@ -348,6 +348,10 @@ namespace Janus.Windows.TimeLine
 					ass = new RowInfo(RowType.Group, schim, mc);
 					ass.GroupIndex = kc.Group.Index;
 					ass.GroupRow = FindGroupRow(schim);
+					if (ass.GroupRow != null)
+					{
+						ass.GroupRow.ParentInfo = ass;
+					}
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
@@ -707,7 +711,7 @@ namespace Janus.Windows.TimeLine
 						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
 						if (cancelPresort && dt != null)
 						{
-							TimeLineGroupRow jCourse = this.GetGroupRow(dt.Node.Item, hr, dt.Parent);
+							TimeLineGroupRow jCourse = dt.GroupRow;
 							jZw.GroupRow = jCourse;
 						}
 						JNSS Dn = wUnavailable.a();
@@ -1469,6 +1473,14 @@ namespace Janus.Windows.TimeLine
 		{
 			needToFillData = true;
 			ProcessFilter();
+		}
+
+		/// <summary>
+		/// The index of the bottom-tier interval at x, counted from the first one shown.
+		/// </summary>
+		private int GetColumnIndexByX(int x)
+		{
+			return (int)Math.Floor((x - columnWidth) / intervalWidth);
 		}
 
 		/// <summary>

@@ -1545,7 +1545,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if (areaResult.RowType == RowType.Group)
 					{
-						return this.GetGroupRow(areaResult.Node.Item, areaResult.Node.Group.Index, areaResult.Parent);
+						return areaResult.GroupRow;
 					}
 					else
 					{
@@ -1556,7 +1556,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if (areaResult.RowType == RowType.Group)
 							{
-								return this.GetGroupRow(areaResult.Node.Item, areaResult.Node.Group.Index, areaResult.Parent);
+								return areaResult.GroupRow;
 							}
 							areaResult = areaResult.Parent;
 						}

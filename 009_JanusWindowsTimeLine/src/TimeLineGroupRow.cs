@@ -203,6 +203,11 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
+		/// <summary>
+		/// The TimeLine row that shows this group row.
+		/// </summary>
+		internal RowInfo ParentInfo;
+
 		internal RowNode GetGroupDescriptorNode()
 		{
 			return this.groupDescriptor;

@@ -241,6 +241,14 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Level of the item's rows: one below the group they sit in.
         /// </summary>
+        /// <summary>
+        /// True when the item has text for its label.
+        /// </summary>
+        internal bool HasCaption
+        {
+            get { return this.Text != null && this.Text.Length > 0; }
+        }
+
         internal int Level
         {
             get { return this.GroupIndex + 1; }
