@@ -78,19 +78,18 @@ namespace Janus.Windows.TimeLine
 				// The top and middle tiers empty selectedItems; the bottom tier branch leaves selectedItems as it is.
 				selectedItems.Clear();
 
-				b(
-				Floor(firstDate, MiddleTier.Interval, MiddleTier.Count) );
+				FirstDate = Floor(firstDate, MiddleTier.Interval, MiddleTier.Count);
 			}
 			else if ( zone == FocusZone.TopTierScale )
 			{
 				mouseIsDown = false;
 				selectedItems.Clear();
 
-				b( Floor(firstDate, TopTier.Interval, TopTier.Count) );
+				FirstDate = Floor(firstDate, TopTier.Interval, TopTier.Count);
 			}
 			else if ( zone == FocusZone.Items )
 			{
-				selectedRange.b( true );
+				selectedRange.IsNull = true;
 				rangeAnchor = DateTime.MinValue;
 				mouseIsDown = false;
 
@@ -133,7 +132,7 @@ namespace Janus.Windows.TimeLine
 			else if ( zone == FocusZone.BottomTierScale )
 			{
 				mouseIsDown = false; 
-				b( Floor(firstDate, BottomTier.Interval, BottomTier.Count) );
+				FirstDate = Floor(firstDate, BottomTier.Interval, BottomTier.Count);
 			}
 			base.Invalidate();
 		}
@@ -444,7 +443,7 @@ namespace Janus.Windows.TimeLine
 				{
 					selectedRange = value;
 
-					b( FocusZone.BottomTierScale ); 
+					FocusZone = FocusZone.BottomTierScale;
 					base.Invalidate( BottomTier.Bounds );
 				}
 			}
@@ -573,7 +572,7 @@ namespace Janus.Windows.TimeLine
 
 		internal void b( RowInfo row )
 		{
-			TimeLineGroupRow selectedGroup = selectedItems.a( row.Node.Item );
+			TimeLineGroupRow selectedGroup = selectedItems.FindGroupRow( row.Node.Item );
 			if ( allowMultiSelect )
 			{
 				// ModifierKeys is compared with ==, so only Ctrl alone or Alt alone counts;
@@ -582,7 +581,7 @@ namespace Janus.Windows.TimeLine
 				{
 					if ( selectedGroup != null )
 					{
-						b( selectedGroup );
+						selectedItems.Remove( selectedGroup );
 						base.Invalidate();
 						return;
 					}
@@ -596,8 +595,8 @@ namespace Janus.Windows.TimeLine
 							// passed to a, so several can be added in one call.
 							if ( Utilities.CompareForGrouping( r.Value, row.Node.Item, null, true ) == 0 )
 							{
-								r.a( row );
-								this.a( r );
+								r.ParentInfo = row;
+								selectedItems.Add( r );
 							}
 						}
 					}
@@ -630,8 +629,8 @@ namespace Janus.Windows.TimeLine
 				{
 					if ( Utilities.CompareForGrouping( r.Value, row.Node.Item, null, true ) == 0 )
 					{
-						r.a( row );
-						this.a( r );
+						r.ParentInfo = row;
+						selectedItems.Add( r );
 					}
 				}
 			}
@@ -672,7 +671,7 @@ namespace Janus.Windows.TimeLine
 				selectedItems.Clear();
 			}
 			// selectedItems is emptied before a(item), so earlier entries are dropped.
-			this.a( item );
+			selectedItems.Add( item );
 			base.Invalidate();
 		} 
 
@@ -684,7 +683,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// When ad() returns non-null, p(null) runs before the row under the cursor is
 			// hit-tested.
-			if ( ad() != null )
+			if ( InPlaceEditItem != null )
 			{
 				InPlaceEditItem = null;
 			}
@@ -711,7 +710,7 @@ namespace Janus.Windows.TimeLine
 								int left = ClientRectangle.Left + groupIndent * row.GroupIndex;
 								if ( pt.X > left && pt.X < left + RowHeaderWidth )
 								{
-									row.Node.a().a( !row.Node.a().a() );
+									row.GroupRow.Expanded = !row.GroupRow.Expanded;
 									RebuildRows();
 								}
 							}
@@ -719,7 +718,7 @@ namespace Janus.Windows.TimeLine
 						else
 						{
 							// t() and H() run after the toggle and before the repaint.
-							row.Node.a( !row.Expanded );
+							row.Node.Expanded = !row.Expanded;
 
 							FormatGroupRowList();
 							LayoutItems();
@@ -793,7 +792,7 @@ namespace Janus.Windows.TimeLine
 
 					if ( item != null )
 					{
-						Rectangle bounds = item.a();
+						Rectangle bounds = Utilities.ToRectangle(item.proposedLayoutRectangle);
 						// Items narrower than 10 pixels are widened to 10 on the right. With
 						// 5-pixel edge zones on both sides, every point of a 10-pixel item falls
 						// in a resize zone, so such items show SizeWE rather than SizeAll when
