@@ -107,11 +107,15 @@ Public Class ReminderForm
     End Function
 
     ''' <summary>
-    ''' Turning the reminder off raises the schedule's change event, which saves the item with its
-    ''' reminder cleared.
+    ''' Turning the reminder off raises the schedule's change event, which saves an appointment
+    ''' with its reminder cleared. That handler passes over to-do items, so a to-do's layout is
+    ''' saved here with both its reminders switched off.
     ''' </summary>
     Private Sub Dismiss(ByVal appointment As ScheduleAppointment)
         appointment.Reminder.Enabled = False
+        If Not IsDBNull(appointment.GetValue("ItemType")) AndAlso appointment.GetValue("ItemType") = "ToDo" Then
+            Call (New SRBusinessLogic.SRBLToDos).UpdateTodo(CInt(appointment.GetValue("AppointmentsUC")), appointment.SettingsInfo, True, FenriLio.PublicVariables.CurrentUserID)
+        End If
     End Sub
 
     ''' <summary>
