@@ -26,6 +26,12 @@ namespace Janus.Windows.TimeLine
         private Size cellSize;
         private bool isCalculated = false;
         private bool isDirty = false;
+        private Rectangle labelBounds;
+        private DateTime minDate = DateTime.MinValue;
+        private DateTime maxDate = DateTime.MaxValue;
+        // Hot and pressed state of the month's header.
+        internal bool MouseOver;
+        internal bool Pressed;
 
         internal CalendarMonth()
         {
@@ -146,6 +152,98 @@ namespace Janus.Windows.TimeLine
             {
                 this.bounds = value;
             }
+        }
+
+        /// <summary>
+        /// The week-number column at the left of the month.
+        /// </summary>
+        internal Rectangle LabelBounds
+        {
+            get { return this.labelBounds; }
+        }
+
+        /// <summary>
+        /// Sets the month's bounds; their height is the header's.
+        /// </summary>
+        internal void SetShapeBounds(Rectangle shapeBounds)
+        {
+            this.bounds = shapeBounds;
+            this.captionTop = shapeBounds;
+        }
+
+        /// <summary>
+        /// Lays the month out at location: the header keeps the height of the bounds, the
+        /// week-number column is sideWidth wide, the weekday row and the six week rows have cells
+        /// of dayWidth by dayHeight. The bounds then span the whole month plus the gap.
+        /// </summary>
+        internal void SetBounds(int dayWidth, int dayHeight, int sideWidth, Point location, Size gap)
+        {
+            int headerHeight = this.bounds.Height;
+            this.captionTop = new Rectangle(location.X, location.Y, sideWidth * 2 + dayWidth * 7, headerHeight);
+            int top = this.captionTop.Bottom;
+            this.labelBounds = new Rectangle(location.X, top, sideWidth, dayHeight * 7);
+            this.cellSize = new Size(dayWidth, dayHeight);
+            for (int column = 0; column < 7; column++)
+            {
+                int left = location.X + sideWidth + column * dayWidth;
+                this.weekDays[column].Rectangle = new Rectangle(left, top, dayWidth, dayHeight);
+                for (int row = 0; row < 6; row++)
+                    this.days[row, column].Rectangle = new Rectangle(left, top + dayHeight * (row + 1), dayWidth, dayHeight);
+            }
+            this.captionBottom = new Rectangle(location.X, top + dayHeight * 7, this.captionTop.Width, 0);
+            this.monthSize = new Size(this.captionTop.Width + gap.Width, headerHeight + dayHeight * 7 + gap.Height);
+            this.bounds = new Rectangle(location, this.monthSize);
+            this.isCalculated = true;
+        }
+
+        internal void SetMinDate(DateTime value)
+        {
+            this.minDate = value;
+        }
+
+        internal void SetMaxDate(DateTime value)
+        {
+            this.maxDate = value;
+        }
+
+        /// <summary>
+        /// Fills the six weeks of the month from the week holding its first day. Days of the
+        /// neighbouring months show only before the first month and after the last one; days
+        /// outside the minimum and maximum dates are not valid. The range runs over the days shown.
+        /// </summary>
+        internal void SetIfFirstOrLast(bool first, bool last, DayOfWeek firstDayOfWeek)
+        {
+            this.startDate = new DateTime(this.year, this.month, 1);
+            this.endDate = new DateTime(this.year, this.month, DateTime.DaysInMonth(this.year, this.month));
+            System.DayOfWeek weekStart = Utilities.ToSystemDayOfWeek(firstDayOfWeek);
+            int lead = ((int)this.startDate.DayOfWeek - (int)weekStart + 7) % 7;
+            this.firstDay = this.startDate.AddDays(-Math.Min(lead, (this.startDate - DateTime.MinValue).Days));
+            DateTime date = this.firstDay;
+            DateTime lastShown = this.endDate;
+            for (int column = 0; column < 7; column++)
+            {
+                this.weekDays[column].ActualDay = this.firstDay.AddDays(column);
+                this.weekDays[column].Display = this.firstDay.AddDays(column).ToString("ddd", Application.CurrentCulture);
+            }
+            for (int row = 0; row < 6; row++)
+            {
+                for (int column = 0; column < 7; column++)
+                {
+                    CalendarDay day = this.days[row, column];
+                    bool trailing = date < this.startDate || date > this.endDate;
+                    day.ActualDay = date;
+                    day.Display = date.Day.ToString(Application.CurrentCulture);
+                    day.IsOverFlow = trailing;
+                    day.IsValidDay = date >= this.minDate.Date && date <= this.maxDate;
+                    day.IsValidTime = !trailing || (first && date < this.startDate) || (last && date > this.endDate);
+                    day.HasEnterTime = false;
+                    if (day.IsValidTime)
+                        lastShown = date;
+                    if (date < DateTime.MaxValue.Date)
+                        date = date.AddDays(1);
+                }
+            }
+            this.range = new DateRange(first ? this.firstDay : this.startDate, lastShown);
         }
 
         internal CalendarDay AtDay(int i)
@@ -493,7 +591,7 @@ namespace Janus.Windows.TimeLine
                 this.isDragging = false;
                 if (this.calendar != null)
                 {
-                    this.calendar.OnDragExit(this.draggingObject);
+                    this.calendar.OnValueUpdated(this.draggingObject);
                 }
             }
         }

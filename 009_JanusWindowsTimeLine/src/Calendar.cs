@@ -726,7 +726,7 @@ namespace Janus.Windows.TimeLine
 						if (IsThemed)
 						{
 							this.helper = new HeaderPainter(null, null, HeaderFormatStyle.ForeColor);	
-							monthDropDown.selectedColor = this.helper.l;		
+							monthDropDown.selectedColor = this.helper.borderColor;		
 							this.helper.ReleaseResources();	
 							this.helper = null;		
 						}
@@ -847,7 +847,7 @@ namespace Janus.Windows.TimeLine
 				if (CurrentVisualStyle == VisualStyle.Office2003)
 				{
 
-					Pen pen = new Pen(helper.l);
+					Pen pen = new Pen(helper.borderColor);
 
 					clientRectangle = Utilities.DrawRectangleBorder( g, pen, clientRectangle );
 
@@ -883,7 +883,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( hotMonth != null )
 				{
-					hotMonth.a(false);
+					hotMonth.MouseOver = false;
 					Invalidate( hotMonth.Bounds );
 				}
 
@@ -891,7 +891,7 @@ namespace Janus.Windows.TimeLine
 
 				if ( hotMonth != null )
 				{
-					hotMonth.a(true);
+					hotMonth.MouseOver = true;
 					Invalidate( hotMonth.Bounds );
 				}
 			}
@@ -903,7 +903,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( pressedMonth != null )
 				{
-					pressedMonth.b(false);
+					pressedMonth.Pressed = false;
 					Invalidate( pressedMonth.Bounds );
 				}
 
@@ -911,7 +911,7 @@ namespace Janus.Windows.TimeLine
 
 				if ( pressedMonth != null )
 				{
-					pressedMonth.b(true);
+					pressedMonth.Pressed = true;
 					Invalidate( pressedMonth.Bounds );
 				}
 			}
@@ -975,7 +975,7 @@ namespace Janus.Windows.TimeLine
 
 					if (!this.IsThemed)
 					{
-						this.DrawDataText(g, rect, italicInfo, headingStyle, italicInfo.a());
+						this.DrawDataText(g, rect, italicInfo, headingStyle, italicInfo.Pressed);
 
 						if (row == 0)
 						{
@@ -995,7 +995,7 @@ namespace Janus.Windows.TimeLine
 					{
 						italicInfo = dtps[row, col];
 
-						Rectangle dayRect = new Rectangle(italicInfo.b().Left, italicInfo.Bounds.Bottom, italicInfo.Bounds.Width, italicInfo.Bounds.Height);
+						Rectangle dayRect = new Rectangle(italicInfo.LabelBounds.Left, italicInfo.Bounds.Bottom, italicInfo.Bounds.Width, italicInfo.Bounds.Height);
 
 						bgBrush = this.GetBackBrush(italicInfo, dayRect, daysBackStyle);
 
@@ -1004,12 +1004,12 @@ namespace Janus.Windows.TimeLine
 							g.FillRectangle(bgBrush, dayRect);
 						}
 
-						if ((timeLine != null) && (timeLine.a(ThemedArea.DropDownCalendar) == VisualStyle.Office2003))
+						if ((timeLine != null) && (timeLine.GetVisualStyle(ThemedArea.DropDownCalendar) == VisualStyle.Office2003))
 						{
 							if (this.IsThemed)
 							{
 
-								System.Drawing.SolidBrush solidBrush4 = new System.Drawing.SolidBrush(this.helper.j);
+								System.Drawing.SolidBrush solidBrush4 = new System.Drawing.SolidBrush(this.helper.tabColor1);
 								Rectangle rrt2 = italicInfo.Bounds;
 								// With several columns, header fills are narrowed by one pixel,
 								// and shifted after the first column, so a gap separates adjacent
@@ -1050,11 +1050,11 @@ namespace Janus.Windows.TimeLine
 						else
 						if (this.IsThemed)
 						{
-							helper.a(g, italicInfo.a(), (Font)null, italicInfo.a(), italicInfo.a(), italicInfo.b(), (StringFormat)null, false, (Brush)null, VisualStyle.Standard);
+							helper.DrawTextInTheRectangle(g, italicInfo.CaptionTop, (Font)null, italicInfo.Caption, italicInfo.MouseOver, italicInfo.Pressed, (StringFormat)null, false, (Brush)null, VisualStyle.Standard);
 						}
 						else
 						{
-							this.DrawDataText(g, italicInfo.Bounds, italicInfo, headingStyle, italicInfo.a());
+							this.DrawDataText(g, italicInfo.Bounds, italicInfo, headingStyle, italicInfo.Pressed);
 						}
 
 						if (row == 0)
@@ -1211,7 +1211,7 @@ namespace Janus.Windows.TimeLine
 					for (int col = 0; col < this.columns; col++)
 					{
 						CalendarMonth italicInfo = this.dtps[row, col];
-						Rectangle headerRect = italicInfo.b();
+						Rectangle headerRect = italicInfo.CaptionTop;
 						if (headerRect.Contains(x, y))
 						{
 							return italicInfo;
@@ -1370,7 +1370,7 @@ namespace Janus.Windows.TimeLine
 					Brush textBrush = null;
 					if (isSelected && CurrentVisualStyle == VisualStyle.Office2003 && this.helper != null)
 					{
-						brush = new SolidBrush(helper.i);
+						brush = new SolidBrush(helper.highlightColor);
 						textBrush = this.GetTextBrush(dayInfo, df7, df1, df2, false);
 					}
 					else
@@ -1443,7 +1443,7 @@ namespace Janus.Windows.TimeLine
 					{
 						int weekOfYear = currentInfo.Calendar.GetWeekOfYear(info4.ActualDay, this.WeekRule, day);
 						RectangleF ef9 = info4.Rectangle;
-						ef9.X = info.b().X;
+						ef9.X = info.LabelBounds.X;
 						if (this.dayHeaderBrush != null)
 						{
 							g.DrawString(weekOfYear.ToString(Application.CurrentCulture), this.WeekNumberFont, this.dayHeaderBrush, ef9, drawFormat);
@@ -1461,8 +1461,8 @@ namespace Janus.Windows.TimeLine
 			}
 			if (this.weekNumbers)
 			{
-				firstWeekTop = info.AtDay(0).a().Bottom;
-				g.DrawLine(this.gridPen, info.b().Right, firstWeekTop, info.b().Right, lastWeekBottom);
+				firstWeekTop = info.AtDay(0).Rectangle.Bottom;
+				g.DrawLine(this.gridPen, info.LabelBounds.Right, firstWeekTop, info.LabelBounds.Right, lastWeekBottom);
 			}
 			df7.ResetCache();
 			df1.ResetCache();
@@ -1666,7 +1666,7 @@ namespace Janus.Windows.TimeLine
 		{
 
 			this.DrawStringFromLeft(g, 
-				italicInfo.Bounds, 
+				italicInfo.Caption, 
 				style.GetStyleFont(this.HeaderFont), 
 				style.GetForeColorBrush(ForeColor), 
 				rect, 
@@ -1757,6 +1757,62 @@ namespace Janus.Windows.TimeLine
 
 		#region Compute Sizes
 
+		/// <summary>
+		/// Sizes the control to hold its grid of months (one by one unless set) laid out like
+		/// the sample month, plus the border.
+		/// </summary>
+		internal void ComputeDroppedControlSize()
+		{
+			this.columns = Math.Max(this.columns, 1);
+			this.rows = Math.Max(this.rows, 1);
+			Size month = this.sampleMonth.MonthSize;
+			Size size = new Size(month.Width * this.columns + this.borderSize.Width, month.Height * this.rows + this.borderSize.Height);
+			if (base.Size != size)
+			{
+				base.Size = size;
+			}
+		}
+
+		/// <summary>
+		/// Builds the grid of months (again when recreate is set or the grid changed) and lays
+		/// every month out in its cell like the sample month.
+		/// </summary>
+		internal void DrawHelper(bool recreate)
+		{
+			int rowCount = Math.Max(this.rows, 1);
+			int columnCount = Math.Max(this.columns, 1);
+			if (recreate || this.dtps == null || this.dtps.GetLength(0) != rowCount || this.dtps.GetLength(1) != columnCount)
+			{
+				this.dtps = new CalendarMonth[rowCount, columnCount];
+				for (int row = 0; row < rowCount; row++)
+				{
+					for (int column = 0; column < columnCount; column++)
+					{
+						this.dtps[row, column] = new CalendarMonth();
+						this.dtps[row, column].Index = row * columnCount + column;
+					}
+				}
+			}
+			Size month = this.sampleMonth.MonthSize;
+			for (int row = 0; row < rowCount; row++)
+			{
+				for (int column = 0; column < columnCount; column++)
+				{
+					Point location = new Point(this.contentRect.Left + column * month.Width, this.contentRect.Top + row * month.Height);
+					this.dtps[row, column].SetShapeBounds(new Rectangle(location.X, location.Y, this.sampleMonth.CaptionTop.Width, this.headerHeight));
+					this.dtps[row, column].SetBounds(this.dayWidth, this.dayHeight, this.sideWidth, location, this.borderSize);
+				}
+			}
+		}
+
+		/// <summary>
+		/// The border takes one pixel on each side, none when there is no border.
+		/// </summary>
+		private void ComputeButtonSize()
+		{
+			this.borderSize = this.borderStyle == BorderStyle.None ? Size.Empty : new Size(2, 2);
+		}
+
 		internal void ComputeSizes() 
 		{		
 			contentRect = ClientRectangle;
@@ -1804,9 +1860,9 @@ namespace Janus.Windows.TimeLine
 				// A month block is seven day columns plus one side column on each side. For
 				// example, dayWidth 20 gives 2*20 + 7*20 = 180 pixels.
 				Rectangle rect = new Rectangle(0, 0, (sideWidth * 2) + (dayWidth * 7), headerHeight);
-				this.sampleMonth.a(rect);
+				this.sampleMonth.SetShapeBounds(rect);
 
-				this.sampleMonth.a(this.dayWidth,this.dayHeight,this.sideWidth,new Point(0,0),borderSize);
+				this.sampleMonth.SetBounds(this.dayWidth,this.dayHeight,this.sideWidth,new Point(0,0),borderSize);
 
 				g.Dispose();
 				g = null;
@@ -2080,17 +2136,17 @@ namespace Janus.Windows.TimeLine
 				for (int Column=0;Column < this.columns;Column++)
 				{
 					cs = dtps[Row,Column];
-					cs.b(day.Month);
+					cs.Month = day.Month;
 					cs.Year = day.Year;							
-					cs.a(maxDate);
-					cs.b(minDate);
+					cs.SetMaxDate(maxDate);
+					cs.SetMinDate(minDate);
 					
 					// Only the first block shows leading days of the previous month, and only the
 					// last block shows trailing days of the next month.
 					isBeforeRowFirst = ((Row == 0) & (Column == 0));
 					isAfterRowLast = (Row == this.rows-1 & Column == this.columns-1);
 										
-					cs.a(isBeforeRowFirst,isAfterRowLast,this.FirstDayOfWeek);
+					cs.SetIfFirstOrLast(isBeforeRowFirst,isAfterRowLast,this.FirstDayOfWeek);
 					// Blocks are filled row by row, one month apart, starting at displayMonth.
 					day = day.AddMonths(1);
 				}

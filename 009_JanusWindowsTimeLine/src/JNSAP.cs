@@ -61,7 +61,7 @@ namespace Janus.Windows.TimeLine
 			// while it is false.
 			this.dropped = true;
 			this.owner = (JNSAC) owner;
-			l();
+			ComputeSizes();
 			ComputeDroppedControlSize();
 
 			// Parent
@@ -81,7 +81,7 @@ namespace Janus.Windows.TimeLine
 			Location = pt;
 
 			// Activate
-			c(true);
+			Utilities.SetCapture(this, true);
 			Visible = true;
 			this.Update();
 		}

@@ -180,18 +180,18 @@ namespace Janus.Windows.TimeLine
 
 		private void d( bool activate )
 		{
-			dropDownCalendar.a( b( ThemedArea.DropDownCalendar ) );
-			dropDownCalendar.a( GetVisualStyle(ThemedArea.DropDownCalendar) );
-			dropDownCalendar.b( FirstDayOfWeek );
+			dropDownCalendar.ThemeEnabled = b( ThemedArea.DropDownCalendar );
+			dropDownCalendar.CurrentVisualStyle = GetVisualStyle(ThemedArea.DropDownCalendar);
+			dropDownCalendar.FirstDayOfWeek = FirstDayOfWeek;
 
 			Rectangle r = ClientRectangle;
 			r.Width = 200;
 			r.Location = PointToScreen( Cursor.Position );
 			r.Location = Cursor.Position;
-			// Any exception from dropDownCalendar.f(firstDate) is discarded, so the drop-down still opens.
+			// Any exception from setting dropDownCalendar.CurrentDate is discarded, so the drop-down still opens.
 			try
 			{
-				dropDownCalendar.f( firstDate );
+				dropDownCalendar.CurrentDate = firstDate;
 			}
 			catch
 			{

@@ -104,7 +104,7 @@ namespace Janus.Windows.TimeLine
             selectedFormatStyle.SetVisualStyle(VisualStyle);
             if (dropDownCalendar != null)
             {
-                dropDownCalendar.v();
+                dropDownCalendar.UpdateHeading();
             }
         }
 
@@ -150,7 +150,7 @@ namespace Janus.Windows.TimeLine
                     ApplyVisualStyle(UpperScaleTiersFormatStyle, theme);
                     break;
                 case ThemedArea.DropDownCalendar:
-                    dropDownCalendar.a(theme);
+                    dropDownCalendar.CurrentVisualStyle = theme;
                     break;
                 case ThemedArea.GroupRows:
                     ApplyVisualStyle(groupRowFormatStyle, theme);
@@ -166,7 +166,7 @@ namespace Janus.Windows.TimeLine
             UpdateFormatStyles();
             if (dropDownCalendar != null)
             {
-                dropDownCalendar.v();
+                dropDownCalendar.UpdateHeading();
             }
         }
 
