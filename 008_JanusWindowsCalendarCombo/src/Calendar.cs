@@ -1122,7 +1122,7 @@ namespace Janus.Windows.CalendarCombo
             // First, Lets draw the header items
 			for (int i = 0; i < 7; i++)
 			{
-				day = ownerShape.GetHeaderDay(i);
+				day = ownerShape.GetDayHeader(i);
 
                 rectangle = day.GetShapeBounds();
 				rectangle.Height = rectangle.Height - 1;
@@ -1141,7 +1141,7 @@ namespace Janus.Windows.CalendarCombo
 				// Fill the shapes
 				for (column = 0; column < 7; column++)
 				{
-					day = ownerShape.GetDayAt (row, column);
+					day = ownerShape.GetDay (row, column);
 					
 					// Only a shown day equal to the selected date gets the selected style, and not
 					// while the clear button has set selectedDayWithForeColor.
@@ -1232,7 +1232,7 @@ namespace Janus.Windows.CalendarCombo
                 if(this.weekNumbers)
 				{
 					format.Alignment = StringAlignment.Near;
-					day = ownerShape.GetDayAt (row, 6);
+					day = ownerShape.GetDay (row, 6);
 
 					// The week number is computed from the last cell of the row minus six days,
 					// which is the row's first day. The iterator holds the first day of the week
@@ -1242,7 +1242,7 @@ namespace Janus.Windows.CalendarCombo
 					// Week numbers are drawn only on rows that have a shown day in the last or
 					// first column.
 					if(!day.GetDayShow())
-						day = ownerShape.GetDayAt (row, 0);
+						day = ownerShape.GetDay (row, 0);
 
 					if(day.GetDayShow())
 					{
@@ -1269,7 +1269,7 @@ namespace Janus.Windows.CalendarCombo
 
 			if(this.weekNumbers)
 			{
-				headersTop = ownerShape.GetHeaderDay (0).GetShapeBounds().Bottom;
+				headersTop = ownerShape.GetDayHeader (0).GetShapeBounds().Bottom;
 				// Draws the vertical separator between the week numbers and the days, from under
 				// the weekday header down to the last numbered row.
 				graphics.DrawLine(this.customPen, ownerShape.GetLabelBounds().Right, headersTop, ownerShape.GetLabelBounds().Right, headersBottom);
@@ -1958,7 +1958,7 @@ namespace Janus.Windows.CalendarCombo
                     MonthLayout shape = this.HitTest(tmpDate);
 					if(shape!=null)
 					{
-						day = shape.HitTest(tmpDate);
+						day = shape.GetDayAt(tmpDate);
 						if(day!=null)
 						{
 							day.SetIsBolded(true);
@@ -1992,7 +1992,7 @@ namespace Janus.Windows.CalendarCombo
 							{
 								if(date<shape.GetDateBounds().upperDate)
 								{
-									CalendarDay day=shape.HitTest(date);
+									CalendarDay day=shape.GetDayAt(date);
 
 									if(day!=null)
 									{
@@ -2127,7 +2127,7 @@ namespace Janus.Windows.CalendarCombo
             MonthLayout shape = this.HitTest(tmpDate);
             if(shape!=null)
             {
-                return shape.HitTest(tmpDate);
+                return shape.GetDayAt(tmpDate);
             }
             return null;
         }

@@ -302,21 +302,6 @@ namespace Janus.Windows.CalendarCombo
 			bounds = new Rectangle(location, monthSize);
 		}
 
-		internal CalendarDay GetHeaderDay(int i)
-		{
-			return GetDayHeader(i);
-		}
-
-		internal CalendarDay GetDayAt(int row, int column)
-		{
-			return GetDay(row, column);
-		}
-
-		internal CalendarDay HitTest(DateTime date)
-		{
-			return GetDayAt(date);
-		}
-
 		internal DateRange GetDateBounds()
 		{
 			return dateRange;
