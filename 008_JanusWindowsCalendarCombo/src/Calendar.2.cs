@@ -170,41 +170,6 @@ namespace Janus.Windows.CalendarCombo
 			SetUnderMouseScrollbarShape(null);
 		}
 
-		internal void SetButtonsStyle(ControlStyle style)
-		{
-			SetControlStyle(style);
-		}
-
-		internal DateTime GetMinDate()
-		{
-			return MinDate;
-		}
-
-		internal void SetMinDate(DateTime value)
-		{
-			MinDate = value;
-		}
-
-		internal DateTime GetMaxDate()
-		{
-			return MaxDate;
-		}
-
-		internal void SetMaxDate(DateTime value)
-		{
-			MaxDate = value;
-		}
-
-		internal DateTime GetSelectedDate()
-		{
-			return SelectedDate;
-		}
-
-		internal void SetSelectedDate(DateTime value)
-		{
-			SelectedDate = value;
-		}
-
 		/// <summary>
 		/// True while the calendar holds no date: set when it is dropped for a null value and by the
 		/// None button, cleared when a date is selected.

@@ -70,7 +70,7 @@ namespace Janus.Windows.CalendarCombo
 
 			controlStyle = new ControlStyle(this);
 			buttonsStyle = new ControlStyle(this);
-			calendar.SetButtonsStyle(buttonsStyle);
+			calendar.SetControlStyle(buttonsStyle);
 			BackColor = SystemColors.Window;
 			Size = new Size(200,20);
 		}
@@ -1428,12 +1428,12 @@ namespace Janus.Windows.CalendarCombo
 		{
 			get
 			{
-				return calendar.GetMinDate();
+				return calendar.MinDate;
 			}
 
 			set
 			{
-				calendar.SetMinDate(value);
+				calendar.MinDate = value;
 				ClampValue();
 			}
 		}
@@ -1448,12 +1448,12 @@ namespace Janus.Windows.CalendarCombo
 		{
 			get
 			{
-				return calendar.GetMaxDate();
+				return calendar.MaxDate;
 			}
 
 			set
 			{
-				calendar.SetMaxDate(value);
+				calendar.MaxDate = value;
 				ClampValue();
 			}
 		}
@@ -2738,13 +2738,13 @@ namespace Janus.Windows.CalendarCombo
 				try
 				{
 					calendar.SetNullSelected(false);
-					calendar.SetSelectedDate(Value);
+					calendar.SelectedDate = Value;
 				}
 				catch{}
 			}
 			else
 			{
-				calendar.SetSelectedDate(DateTime.Today);
+				calendar.SelectedDate = DateTime.Today;
 				calendar.SetNullSelected(true);
 			}
 			if(!IsNullDate)
@@ -2928,7 +2928,7 @@ namespace Janus.Windows.CalendarCombo
 					kHour=currentValue.Hour;
 					// Only the calendar's day is taken. Hour, minute and second are kept from the
 					// current value; for example, 14:30:05 survives picking another day.
-					Value=new DateTime(calendar.GetSelectedDate().Year,calendar.GetSelectedDate().Month,calendar.GetSelectedDate().Day,kHour,kMin,kSec);
+					Value=new DateTime(calendar.SelectedDate.Year,calendar.SelectedDate.Month,calendar.SelectedDate.Day,kHour,kMin,kSec);
 				}
 				if(textBox!=null)
 				{
