@@ -376,11 +376,11 @@ Public Class CashOnCashCalculatorView
             Dim rc As New ZallaLix.clsReportCriteria
             With rc
 
-                .reportMode = ZallaLix.clsReportCriteria.eReportMode.MAIN
+                .reportMode = ZallaLix.clsReportCriteria.eReportMode.eCalculator
                 .IndividualReportUC = 1
                 .PropertyFinancialDS = ds
                 .reportStyle = ReportStyle
-                .ReportName = ZallaLix.clsReportCriteria.eReportNames.PRINT_PROPERTY_FACT_SHEET
+                .ReportName = ZallaLix.clsReportCriteria.eReportNames.eCashCalc
 
             End With
             frmReportWizard.OpenForIndividualReport(rc, False)

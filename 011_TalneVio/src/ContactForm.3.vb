@@ -572,7 +572,7 @@ Partial Public Class ContactForm
     Private Sub PrintThisContact()
         Dim rc As New ZallaLix.clsReportCriteria
 
-        rc.reportMode = clsReportCriteria.eReportMode.Individual
+        rc.reportMode = clsReportCriteria.eReportMode.eContact
         rc.IndividualReportUC = mUniqueCode
 
         Call frmReportWizard.OpenForIndividualReport(rc, False)

@@ -382,12 +382,12 @@ Public Class NOICalculatorView
         ' Set report criteria with appropriate data
         Dim criteria As New ZallaLix.clsReportCriteria
 
-        criteria.reportMode = ZallaLix.clsReportCriteria.eReportMode.IndividualReport
+        criteria.reportMode = ZallaLix.clsReportCriteria.eReportMode.eCalculator
         criteria.IndividualReportUC = 1
         criteria.PropertyFinancialDS = dsPropertyFinancials
 
         criteria.reportStyle = "NOI Calc"
-        criteria.ReportName = ZallaLix.clsReportCriteria.eReportNames.PropertyFinancialInfoSheets
+        criteria.ReportName = ZallaLix.clsReportCriteria.eReportNames.eNOICalc
 
         frmReportWizard.OpenForIndividualReport(criteria, False)
     End Sub

@@ -426,12 +426,12 @@ Public Class ValueLoanCalculatorView
 
             Dim PropertyUC As Integer = 1
 
-            reportCriteria.reportMode = ZallaLix.clsReportCriteria.eReportMode.PropertyFinancials
+            reportCriteria.reportMode = ZallaLix.clsReportCriteria.eReportMode.eCalculator
             reportCriteria.IndividualReportUC = PropertyUC
 
             reportCriteria.PropertyFinancialDS = ds
             reportCriteria.reportStyle = propertyfinView
-            reportCriteria.ReportName = ZallaLix.clsReportCriteria.eReportNames.PropertyFinancial
+            reportCriteria.ReportName = ZallaLix.clsReportCriteria.eReportNames.eValueCalc
 
             frmReportWizard.OpenForIndividualReport(reportCriteria, False)
         End With

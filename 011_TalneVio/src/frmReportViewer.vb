@@ -202,7 +202,7 @@ Public Class frmReportViewer
                 Return True
             End If
             Select Case myReportCriteria.printOption
-                Case clsReportCriteria.ePrintOptions.Preview
+                Case clsReportCriteria.ePrintOptions.eDisplay
                     ' Each step appends a marker to the shared error log. If the viewer throws,
                     ' the messages from the handlers below then show how far the preview got.
                     ZallaLix.clsSYSATRAGlobal.strReportsError &= " DisplayOption : before DisplayGroupTree."
@@ -221,7 +221,7 @@ Public Class frmReportViewer
                     ' Preview is modal, so this call returns only when the user closes the form.
                     Me.ShowDialog()
                     ZallaLix.clsSYSATRAGlobal.strReportsError &= " DisplayOption : after showdialog."
-                Case clsReportCriteria.ePrintOptions.Email
+                Case clsReportCriteria.ePrintOptions.eEmail
                     myReport.ExportOptions.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat
                     myReport.ExportOptions.ExportDestinationType = CrystalDecisions.Shared.ExportDestinationType.DiskFile
                     ' The file goes to the temp folder as report name plus user ID, for example
@@ -248,7 +248,7 @@ Public Class frmReportViewer
                     myReport.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, emailFileName)
                     Dim fEmail As New frmEmailOptions
                     fEmail.openEmailOptions(frmEmailOptions.comingFromForms.eReports, 0, "", 0, emailFileName, 0, 0, False, 0, ReportName)
-                Case clsReportCriteria.ePrintOptions.Print
+                Case clsReportCriteria.ePrintOptions.ePrint
                     ' Build the report and get a reference to it:
                     Try
                         ' Prints one copy, collated; 0 for both page numbers prints all pages.
@@ -261,7 +261,7 @@ Public Class frmReportViewer
                     End Try
 
 
-                Case clsReportCriteria.ePrintOptions.Save
+                Case clsReportCriteria.ePrintOptions.eSavetoComputer
                     Dim temp As String
                     Dim myFileDialog As New SaveFileDialog
                     myFileDialog.AddExtension = True
@@ -284,7 +284,7 @@ Public Class frmReportViewer
                     myReport.ExportOptions.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat
                     myReport.ExportOptions.ExportDestinationType = CrystalDecisions.Shared.ExportDestinationType.DiskFile
                     myReport.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, temp)
-                Case clsReportCriteria.ePrintOptions.Document
+                Case clsReportCriteria.ePrintOptions.eSavetoSimple
                     Dim DocumentName As String
                     Dim objBLDocs As New SRBLDocuments
                     Dim objDocument As ZallaLix.clsDocuments

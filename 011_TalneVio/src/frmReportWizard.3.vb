@@ -50,14 +50,14 @@ Partial Public Class frmReportWizard
       End If
 
       'for an individual report, the report type is the full residential, so we'll set it here to mimic the bulk transaction report we'll be using. 
-      If frm.myReportCriteria.reportStyle = "Residential" And frm.HoldReportType = eReportType.reportNotSet Then
-        frm.HoldReportType = eReportType.FullResidentialTransaction
-        frm.myReportCriteria.reportType = eReportType.FullResidentialTransaction
-      ElseIf frm.HoldReportType = eReportType.reportNotSet Then
+      If frm.myReportCriteria.reportStyle = "Residential" And frm.HoldReportType = eReportType.eNotSet Then
+        frm.HoldReportType = eReportType.eFullResidentialTransaction
+        frm.myReportCriteria.reportType = eReportType.eFullResidentialTransaction
+      ElseIf frm.HoldReportType = eReportType.eNotSet Then
         ' Any reportStyle other than "Residential", including an empty one, falls to the
         ' commercial default when no report type was set.
-        frm.HoldReportType = eReportType.FullCommercialTransaction
-        frm.myReportCriteria.reportType = eReportType.FullCommercialTransaction
+        frm.HoldReportType = eReportType.eFullCommercialTransaction
+        frm.myReportCriteria.reportType = eReportType.eFullCommercialTransaction
       End If
 
       ' A non-empty TabSet takes precedence over photos and every mode check below. Len of a
@@ -66,7 +66,7 @@ Partial Public Class frmReportWizard
       If Len(frm.myReportCriteria.TabSet) > 0 Then
 
         'we only want to see Brokerage for vacation rentals report
-        If frm.myReportCriteria.ReportName = eReportNames.VacationRentalsPipelineReport Then
+        If frm.myReportCriteria.ReportName = eReportNames.eAcquisitionPipeline Then
           ' The deal-type selection is replaced by the single value "2" and brokerage is flagged.
           ' Both are set before PopulateForm, which reads the selection flags when loading
           ' statuses.
@@ -89,7 +89,7 @@ Partial Public Class frmReportWizard
         frm.arrTabs = Split(frm.myReportCriteria.TabSet, ",")
         frm.SetTab(frm.DetermineNextTabFromSet(CType(-1, eReportTabs)))
 
-      ElseIf frm.myReportCriteria.WithPhotos = ePhotos.Yes Then
+      ElseIf frm.myReportCriteria.WithPhotos = ePhotos.withPhotos Then
 
         ' if photos was checked in file - formatting, then check to see if photos exist.
         'If they don't, skip the photos tab
@@ -102,23 +102,23 @@ Partial Public Class frmReportWizard
           'photos for phone calls don't have mail merge data.  
           'so we skip the page with photos on it for phone calls
           'if there are no photos selected.
-          frm.SetTab(eReportTabs.tabPhotos)
+          frm.SetTab(eReportTabs.ePhotos)
         Else
           frm.SetTab(CType(12, eReportTabs))
         End If
 
-      ElseIf frm.myReportCriteria.ReportMode = eReportMode.modeUsualMode And frm.HoldReportType = eReportType.TransactionReport Then
+      ElseIf frm.myReportCriteria.ReportMode = eReportMode.eUsualMode And frm.HoldReportType = eReportType.eTransactionReport Then
 
         ' if we are accessing a report that doesn't use any special formatting but needs a selection of deal types. 
         frm.PopulateForm(True)
-        frm.SetTab(eReportTabs.tabTransactionType)
+        frm.SetTab(eReportTabs.epropReportTypeComRes)
 
-      ElseIf frm.HoldReportType = eReportType.TransactionReport Then
+      ElseIf frm.HoldReportType = eReportType.eTransactionReport Then
 
         ' if we are accessing a report that doesn't use any special formatting but needs a selection of deal types. 
         'usual mode = 1 and inserttrackingrecord = false
         frm.PopulateForm(False)
-        frm.SetTab(eReportTabs.tabTransactionType)
+        frm.SetTab(eReportTabs.epropReportTypeComRes)
 
       Else
 
@@ -132,9 +132,9 @@ Partial Public Class frmReportWizard
       ' its lists stay empty and the title stays "Report Wizard". The separate-sheets option
       ' replaces the long format only for transaction reports in transaction mode, excluding the
       ' two summary reports.
-      If frm.myReportCriteria.ReportMode = eReportMode.modeTransactionReport And frm.HoldReportType = eReportType.TransactionReport _
-        And frm.myReportCriteria.ReportName <> eReportNames.SalespersonSummary _
-        And frm.myReportCriteria.ReportName <> eReportNames.StatusSummary Then
+      If frm.myReportCriteria.ReportMode = eReportMode.eDeal And frm.HoldReportType = eReportType.eTransactionReport _
+        And frm.myReportCriteria.ReportName <> eReportNames.eSalespersonSummary _
+        And frm.myReportCriteria.ReportName <> eReportNames.eStatusSummary Then
         frm.chkSeparateSheets.Visible = True
         frm.rdbLongReport.Visible = False
       End If
@@ -179,7 +179,7 @@ Partial Public Class frmReportWizard
     Select Case myReportCriteria.ReportName
       'the following reports are ones where the default report criteria in tblReportCriteria is not allowed
       'when a report is saved in tblReportCriteria, that ReportCriteriaName passes to the front end in 
-      Case eReportNames.SalespersonSummary, eReportNames.VacationRentalsPipelineReport, eReportNames.StatusSummary
+      Case eReportNames.eSalespersonSummary, eReportNames.eAcquisitionPipeline, eReportNames.eStatusSummary
         Sql = "SELECT ReportCriteriaUC as Value, ReportCriteriaName as Display FROM tblReportCriteria " & _
         "WHERE ReportUserId_FK = '" & Replace(FenriLio.PublicVariables.CurrentUserID, "'", "''") & _
         "' AND ReportId = " & CStr(myReportCriteria.ReportName)
@@ -187,7 +187,7 @@ Partial Public Class frmReportWizard
         Sql = "SELECT ReportCriteriaUC as Value, ReportCriteriaName as Display FROM tblReportCriteria " & _
         "WHERE ReportUserId_FK = '" & Replace(FenriLio.PublicVariables.CurrentUserID, "'", "''") & _
                   "' AND ReportMode = " & CInt(myReportCriteria.reportMode) & _
-                  " AND ReportID NOT IN (" & eReportNames.VacationRentalsPipelineReport & "," & eReportNames.SalespersonSummary & "," & eReportNames.StatusSummary & ")"
+                  " AND ReportID NOT IN (" & eReportNames.eAcquisitionPipeline & "," & eReportNames.eSalespersonSummary & "," & eReportNames.eStatusSummary & ")"
     End Select
 
     ' The Value and Display aliases in the SQL are the columns handed to the combo.
@@ -206,7 +206,7 @@ Partial Public Class frmReportWizard
 
     Select Case myReportCriteria.reportMode
 
-      Case eReportMode.modeContactReport
+      Case eReportMode.eContact
 
         'change the title of the form to print contact report
         Me.Text = "Print Contact Report"
@@ -258,7 +258,7 @@ Partial Public Class frmReportWizard
         'not specifying the contact type forces just individuals to be printed. 
         myReportCriteria.ContactGroupToPrint = 1
 
-      Case eReportMode.modePropertyReport
+      Case eReportMode.eProperty
         'change the title of the form to print property report
         Me.Text = "Print Property Report"
         'get the label right for whether we are selecting inventory conditions or 
@@ -335,7 +335,7 @@ Partial Public Class frmReportWizard
         Call Functions.GridEx.FillGridExWithDataTable(grdStates, dtStates, True, False, True, True, False, False)
 
         ' Ask for Document Property for Property report when it has photo only.
-        If (myReportCriteria.WithPhotos = ePhotos.Yes) Then
+        If (myReportCriteria.WithPhotos = ePhotos.withPhotos) Then
 
           ' IndividualReportUC is appended without quotes, so it must be numeric text. An empty
           ' value would leave "documentrecordUC_FK = " with nothing after it.
@@ -356,7 +356,7 @@ Partial Public Class frmReportWizard
 
         End If
 
-      Case eReportMode.modeTransactionReport
+      Case eReportMode.eDeal
 
         'change the title of the form to print transaction report
         Me.Text = "Print Transaction Report"
@@ -364,13 +364,13 @@ Partial Public Class frmReportWizard
         'only hide the residential / commercial
         'if this is the comp analysis screen 
 
-        If myReportCriteria.ReportName = eReportNames.SalespersonSummary Or _
-           myReportCriteria.ReportName = eReportNames.StatusSummary Then
+        If myReportCriteria.ReportName = eReportNames.eSalespersonSummary Or _
+           myReportCriteria.ReportName = eReportNames.eStatusSummary Then
 
-          If myReportCriteria.ReportName = eReportNames.SalespersonSummary Then
+          If myReportCriteria.ReportName = eReportNames.eSalespersonSummary Then
             'change the title of the form
             Me.Text = "Print Salesperson Summary"
-          ElseIf myReportCriteria.ReportName = eReportNames.StatusSummary Then
+          ElseIf myReportCriteria.ReportName = eReportNames.eStatusSummary Then
             'change the title of the form
             Me.Text = "Print Status Summary"
           End If
@@ -394,7 +394,7 @@ Partial Public Class frmReportWizard
         LoadDealStatus()
 
         'change the title of the form to print transaction report
-        If myReportCriteria.ReportName = eReportNames.VacationRentalsPipelineReport Then
+        If myReportCriteria.ReportName = eReportNames.eAcquisitionPipeline Then
           ' This title is set after the summary titles and overrides only "Print Transaction
           ' Report", since the summary names are excluded here.
           Me.Text = "Print Acquisition Pipeline"
@@ -482,7 +482,7 @@ Partial Public Class frmReportWizard
 
         End If
 
-        If myReportCriteria.ReportName = eReportNames.SalespersonSummary Then
+        If myReportCriteria.ReportName = eReportNames.eSalespersonSummary Then
 
           ' The salesperson summary never offers the salespeople option, whatever the software
           ' level.

@@ -84,7 +84,7 @@ Partial Public Class frmReportWizard
             mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropertyClassificationUC as HiddenUC, PropertyClassificationType as Type FROM tblPropertyClassification WHERE NOT PropertyClassTypeUC_FK = " & 1
         End If
         ' Executive summary replaces either filter above and lists every classification.
-        If myReportCriteria.reportMode = eReportMode.ExecutiveSummary Then
+        If myReportCriteria.reportMode = eReportMode.eExecutiveSummary Then
             'EXECUTIVE SUMMARY OPTIONS
             ' Fetch Proprty Type from DB.
             mySQL = "SELECT  CAST(0 AS bit) AS [Include?], PropertyClassificationUC as HiddenUC, PropertyClassificationType as Type FROM tblPropertyClassification"
@@ -95,7 +95,7 @@ Partial Public Class frmReportWizard
 
         ' House type filters apply only to residential. For commercial the grid and its buttons
         ' are hidden, and dtPropHouseTypes keeps whatever it last held.
-        If residential Or (residential And myReportCriteria.reportMode = eReportMode.ExecutiveSummary) Then
+        If residential Or (residential And myReportCriteria.reportMode = eReportMode.eExecutiveSummary) Then
             'show residential options
             lblHouseTypes.Visible = True
             grdHouseTypes.Visible = True
@@ -147,7 +147,7 @@ Partial Public Class frmReportWizard
     Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNext.Click
         Dim NextTab As Integer
 
-        If uiTabReportControl.SelectedTab.Index = eReportTabs.Photos Then
+        If uiTabReportControl.SelectedTab.Index = eReportTabs.ePhotos Then
             Dim NumberOfPhotosAllowed As Integer
             ' The photo limit depends on the report: 4 for residential, 3 otherwise.
             If myReportCriteria.isResidential Then
@@ -196,7 +196,7 @@ Partial Public Class frmReportWizard
         uiTabReportControl.Focus()
 
         'Next & Finish Buttons
-        If num = eReportTabs.Finish Then
+        If num = eReportTabs.ePrint Then
             cmdFinish.Visible = False
             cmdNext.Text = "Finish"
         Else
@@ -215,15 +215,15 @@ Partial Public Class frmReportWizard
                 cmdPrevious.Enabled = True
             End If
         Else
-            If num = eReportTabs.Properties Then
+            If num = eReportTabs.eCriteriaPropType Then
                 cmdPrevious.Enabled = False
-            ElseIf num = eReportTabs.Brochure And myReportCriteria.reportMode = eReportMode.PropertyWithPerformance Then
+            ElseIf num = eReportTabs.eBrochure And myReportCriteria.reportMode = eReportMode.ePropertyWithPerformance Then
                 cmdPrevious.Enabled = False
-            ElseIf HoldReportType = eReportType.PropertyWithCommentsPhotos Or myReportCriteria.reportType = eReportType.CoverPresentation Then
+            ElseIf HoldReportType = eReportType.eIndividualWithPhotos Or myReportCriteria.reportType = eReportType.eCoverPresentation Then
                 ' For photo and cover reports, Previous is enabled only on Finish and only when
                 ' photos exist, since that is the one case where DeterminePreviousTab returns
                 ' Photos.
-                If grdPhotos.RowCount <> 0 And num = eReportTabs.Finish Then
+                If grdPhotos.RowCount <> 0 And num = eReportTabs.ePrint Then
                     cmdPrevious.Enabled = True
                 Else
                     cmdPrevious.Enabled = False
@@ -248,14 +248,14 @@ Partial Public Class frmReportWizard
         For intC = 0 To UBound(arrTabs)
             If CurrentTab = Trim(arrTabs(intC)) Then
                 If intC = UBound(arrTabs) Then
-                    tabnum = eReportTabs.Finish
+                    tabnum = eReportTabs.ePrint
                 Else
                     tabnum = Trim(arrTabs(intC + 1))
                 End If
 
                 Exit For
             ElseIf intC = UBound(arrTabs) Then
-                tabnum = eReportTabs.Finish
+                tabnum = eReportTabs.ePrint
             ElseIf CurrentTab = -1 Then
                 tabnum = CType(arrTabs(0), Integer)
             End If
@@ -272,7 +272,7 @@ Partial Public Class frmReportWizard
         Dim inLoop As Integer
         Dim tabnum As eReportTabs
 
-        If CurrentTab = eReportTabs.Finish Then
+        If CurrentTab = eReportTabs.ePrint Then
             inLoop = UBound(arrTabs)
             tabnum = CType(arrTabs(inLoop - 1), Integer)
         Else
@@ -292,7 +292,7 @@ Partial Public Class frmReportWizard
         'Steps though tabs in order based on the previous screens/selections/clicking next
         Select Case CurrentTab
             ' report criteria
-            Case eReportTabs.Properties
+            Case eReportTabs.eCriteriaPropType
                 If Len(myReportCriteria.TabSet) > 0 Then
                     ' This fills arrTabs for later set-based navigation. Entry 1 is returned, so
                     ' entry 0 is expected to be this Properties tab.
@@ -304,20 +304,20 @@ Partial Public Class frmReportWizard
                     ' The Photos tab is shown only when there are photos to pick; otherwise the
                     ' wizard goes straight to Finish.
                     If grdPhotos.RowCount <> 0 Then
-                        DetermineNextTab = eReportTabs.Photos
+                        DetermineNextTab = eReportTabs.ePhotos
                     Else
-                        DetermineNextTab = eReportTabs.Finish
+                        DetermineNextTab = eReportTabs.ePrint
                     End If
-                ElseIf myReportCriteria.reportMode = eReportMode.FeaturedProperty And HoldReportType = eReportType.FeaturedProperty Then
-                    DetermineNextTab = eReportTabs.Brochure
-                ElseIf HoldReportType = eReportType.FeaturedProperty Then
-                    DetermineNextTab = eReportTabs.ReportType
+                ElseIf myReportCriteria.reportMode = eReportMode.eFeaturedProperty And HoldReportType = eReportType.eFeaturedProperty Then
+                    DetermineNextTab = eReportTabs.eBrochure
+                ElseIf HoldReportType = eReportType.eFeaturedProperty Then
+                    DetermineNextTab = eReportTabs.eTypeShortLong
                 Else
                     ' if go through whole process
-                    DetermineNextTab = eReportTabs.Finish
+                    DetermineNextTab = eReportTabs.ePrint
                 End If
 
-            Case eReportTabs.Brochure
+            Case eReportTabs.eBrochure
                 'first thing was built for brocher it is set to customize
                 If previousrescomtype = IIf(rdbPropResidReport.Checked, 1, 2) Then
 
@@ -339,50 +339,50 @@ Partial Public Class frmReportWizard
                     frameSalespeopleOption.Visible = True
                 End If
 
-                DetermineNextTab = eReportTabs.ReportType
+                DetermineNextTab = eReportTabs.eTypeShortLong
 
-            Case eReportTabs.Status
+            Case eReportTabs.eTransStatus
                 ' With no transaction type checked, People and Presentations are skipped.
                 ' DeterminePreviousTab mirrors this for Presentations.
                 If chkBrokerage.Checked = False And chkFinancing.Checked = False And chkLeasing.Checked = False Then
-                    DetermineNextTab = eReportTabs.ExecutiveSummary
+                    DetermineNextTab = eReportTabs.eExecutiveSummary
                 Else
-                    DetermineNextTab = eReportTabs.People
+                    DetermineNextTab = eReportTabs.eSalespeople
                 End If
 
-            Case eReportTabs.People
-                DetermineNextTab = eReportTabs.Presentations
+            Case eReportTabs.eSalespeople
+                DetermineNextTab = eReportTabs.ePresentations
 
                 'report format  
-            Case eReportTabs.Presentations
-                DetermineNextTab = eReportTabs.ExecutiveSummary
+            Case eReportTabs.ePresentations
+                DetermineNextTab = eReportTabs.eExecutiveSummary
 
-            Case eReportTabs.ExecutiveSummary
-                DetermineNextTab = eReportTabs.Options
+            Case eReportTabs.eExecutiveSummary
+                DetermineNextTab = eReportTabs.eOptions
 
-            Case eReportTabs.Options
-                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.FeaturedProperty And myReportCriteria.reportType = eReportType.CoverPresentation Then
-                    DetermineNextTab = eReportTabs.Photos
+            Case eReportTabs.eOptions
+                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.eFeaturedProperty And myReportCriteria.reportType = eReportType.eCoverPresentation Then
+                    DetermineNextTab = eReportTabs.ePhotos
                 Else
-                    DetermineNextTab = eReportTabs.Performance
+                    DetermineNextTab = eReportTabs.ePerformance
                 End If
 
-            Case eReportTabs.Photos
-                DetermineNextTab = eReportTabs.Finish
+            Case eReportTabs.ePhotos
+                DetermineNextTab = eReportTabs.ePrint
 
-            Case eReportTabs.Performance
-                DetermineNextTab = eReportTabs.Finish
+            Case eReportTabs.ePerformance
+                DetermineNextTab = eReportTabs.ePrint
 
                 'report type
-            Case eReportTabs.ReportType
+            Case eReportTabs.eTypeShortLong
                 If rdbPropResidReport.Checked Then
-                    DetermineNextTab = eReportTabs.Status
+                    DetermineNextTab = eReportTabs.eTransStatus
                 Else
-                    DetermineNextTab = eReportTabs.Status
+                    DetermineNextTab = eReportTabs.eTransStatus
                 End If
 
             Case Else
-                DetermineNextTab = eReportTabs.Finish
+                DetermineNextTab = eReportTabs.ePrint
         End Select
 
     End Function
@@ -392,62 +392,62 @@ Partial Public Class frmReportWizard
         ' step through module form
         ' Steps up through tabs in order, jumping over skipped tabs where applicable
         Select Case CurrentTab
-            Case eReportTabs.Brochure
+            Case eReportTabs.eBrochure
                 ' Without stored criteria, Brochure returns itself, so Previous leaves the user
                 ' where they are.
                 If HoldReportCriteriaStored = True Then
-                    DeterminePreviousTab = eReportTabs.Properties
+                    DeterminePreviousTab = eReportTabs.eCriteriaPropType
                 Else
-                    DeterminePreviousTab = eReportTabs.Brochure
+                    DeterminePreviousTab = eReportTabs.eBrochure
 
                 End If
 
-            Case eReportTabs.Status
-                DeterminePreviousTab = eReportTabs.ReportType
+            Case eReportTabs.eTransStatus
+                DeterminePreviousTab = eReportTabs.eTypeShortLong
 
-            Case eReportTabs.Photos
-                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
-                    DeterminePreviousTab = eReportTabs.Status
+            Case eReportTabs.ePhotos
+                If myReportCriteria.isResidential And myReportCriteria.reportMode = eReportMode.eFeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.eTransStatus
                 Else
-                    DeterminePreviousTab = eReportTabs.Brochure
+                    DeterminePreviousTab = eReportTabs.eBrochure
                 End If
 
-            Case eReportTabs.ReportType
-                If myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
-                    DeterminePreviousTab = eReportTabs.Brochure
+            Case eReportTabs.eTypeShortLong
+                If myReportCriteria.reportMode = eReportMode.eFeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.eBrochure
                 End If
 
                 'report format
-            Case eReportTabs.Presentations
+            Case eReportTabs.ePresentations
                 If chkBrokerage.Checked = False And chkFinancing.Checked = False And chkLeasing.Checked = False Then
-                    DeterminePreviousTab = eReportTabs.Status
+                    DeterminePreviousTab = eReportTabs.eTransStatus
                 Else
-                    DeterminePreviousTab = eReportTabs.People
+                    DeterminePreviousTab = eReportTabs.eSalespeople
                 End If
 
-            Case eReportTabs.ExecutiveSummary
-                DeterminePreviousTab = eReportTabs.Presentations
+            Case eReportTabs.eExecutiveSummary
+                DeterminePreviousTab = eReportTabs.ePresentations
 
-            Case eReportTabs.People
-                DeterminePreviousTab = eReportTabs.Status
+            Case eReportTabs.eSalespeople
+                DeterminePreviousTab = eReportTabs.eTransStatus
 
-            Case eReportTabs.Options
-                DeterminePreviousTab = eReportTabs.ExecutiveSummary
+            Case eReportTabs.eOptions
+                DeterminePreviousTab = eReportTabs.eExecutiveSummary
 
-            Case eReportTabs.Performance
-                DeterminePreviousTab = eReportTabs.Options
+            Case eReportTabs.ePerformance
+                DeterminePreviousTab = eReportTabs.eOptions
 
-            Case eReportTabs.Finish
+            Case eReportTabs.ePrint
                 If rdbPropResidReport.Checked Then
-                    DeterminePreviousTab = eReportTabs.Performance
-                ElseIf myReportCriteria.isResidential = False And myReportCriteria.reportMode = eReportMode.FeaturedProperty Then
-                    DeterminePreviousTab = eReportTabs.Performance
+                    DeterminePreviousTab = eReportTabs.ePerformance
+                ElseIf myReportCriteria.isResidential = False And myReportCriteria.reportMode = eReportMode.eFeaturedProperty Then
+                    DeterminePreviousTab = eReportTabs.ePerformance
                 End If
                 ' In VB, And binds tighter than Or, so this reads as PropertyWithCommentsPhotos Or
                 ' (CoverPresentation And photos exist). When it holds, it overrides the
                 ' Performance choice above.
-                If HoldReportType = eReportType.PropertyWithCommentsPhotos Or myReportCriteria.reportType = eReportType.CoverPresentation And grdPhotos.RowCount <> 0 Then
-                    DeterminePreviousTab = eReportTabs.Photos
+                If HoldReportType = eReportType.eIndividualWithPhotos Or myReportCriteria.reportType = eReportType.eCoverPresentation And grdPhotos.RowCount <> 0 Then
+                    DeterminePreviousTab = eReportTabs.ePhotos
                 End If
 
         End Select

@@ -75,73 +75,73 @@ Partial Public Class frmReportWizard
 
         ' If none of these options is checked, printOption keeps whatever value it already had.
         If rdbDisplay.Checked Then
-            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.Display
+            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.eDisplay
         ElseIf rdbPrint.Checked Then
-            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.Print
+            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.ePrint
         ElseIf rdbEmail.Checked Then
-            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.Email
+            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.eEmail
         ElseIf rdbSaveComputer.Checked Then
-            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.Save
+            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.eSavetoComputer
         ElseIf rdbSaveSimple.Checked Then
-            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.SaveSimple
+            myReportCriteria.printOption = clsReportCriteria.ePrintOptions.eSavetoSimple
         End If
 
         ' Most branches set ReportName before calling the loader. Calculator, the non-RentRoll
         ' fact sheet, the transaction fact sheet and AvailReportNonIncome leave ReportName as it
         ' was.
         Select Case myReportCriteria.reportMode
-            Case clsReportCriteria.eReportMode.Contacts
+            Case clsReportCriteria.eReportMode.eContact
                 Select Case myReportCriteria.reportType
-                    Case clsReportCriteria.eReportType.Long
-                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.ContactsLong
+                    Case clsReportCriteria.eReportType.eLong
+                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsLong
                         blnRead = frmHeader.loadContactsReportLongAndShort(myReportCriteria, Me)
                         frmHeader.Dispose()
 
-                    Case clsReportCriteria.eReportType.Short
-                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.ContactsShort
+                    Case clsReportCriteria.eReportType.eShort
+                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsShort
                         blnRead = frmHeader.loadContactsReportLongAndShort(myReportCriteria, Me)
                         frmHeader.Dispose()
 
-                    Case clsReportCriteria.eReportType.ListOnly
-                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.ContactsList
+                    Case clsReportCriteria.eReportType.eList
+                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactInfo
                         blnRead = frmHeader.loadGenericReport(myReportCriteria, Me)
                         frmHeader.Dispose()
                 End Select
 
-            Case clsReportCriteria.eReportMode.Calculator
+            Case clsReportCriteria.eReportMode.eCalculator
                 blnRead = frmHeader.loadCalculatorReport(myReportCriteria, Me)
                 frmHeader.Dispose()
 
-            Case clsReportCriteria.eReportMode.Property
+            Case clsReportCriteria.eReportMode.eProperty
                 Select Case myReportCriteria.reportType
-                    Case clsReportCriteria.eReportType.Long
+                    Case clsReportCriteria.eReportType.eLong
                         If rdbPropResidReport.Checked Then
-                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.PropResidLong
+                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.eResidentialPropertyLong
                             blnRead = frmHeader.loadGenericReport(myReportCriteria, Me)
                         Else
-                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.PropertyLong
+                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyLong
                             blnRead = frmHeader.loadPropertyReportLongAndShort(myReportCriteria, Me)
                         End If
                         frmHeader.Dispose()
-                    Case clsReportCriteria.eReportType.Short
+                    Case clsReportCriteria.eReportType.eShort
                         If rdbPropResidReport.Checked Then
-                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.PropResidShort
+                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.eResidentialPropertyShort
                             blnRead = frmHeader.loadGenericReport(myReportCriteria, Me)
                         Else
-                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.PropertyShort
+                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyShort
                             blnRead = frmHeader.loadPropertyReportLongAndShort(myReportCriteria, Me)
 
                         End If
                         frmHeader.Dispose()
-                    Case clsReportCriteria.eReportType.FactSheet
+                    Case clsReportCriteria.eReportType.eIndividual
                         If myReportCriteria.reportStyle = "RentRoll" Then
-                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.PropertyFactSheetRentRoll
+                            myReportCriteria.ReportName = clsReportCriteria.eReportNames.eRentRoll
                             blnRead = frmHeader.loadGenericReport(myReportCriteria, Me)
                         Else
                             blnRead = frmHeader.loadPropFactSheet(myReportCriteria, Me)
                         End If
                         frmHeader.Dispose()
-                    Case clsReportCriteria.eReportType.ResidentialFactSheet
+                    Case clsReportCriteria.eReportType.eIndividual
                         ' A residential fact sheet runs only when isResidential is set. Otherwise
                         ' no report is produced and blnRead stays False.
                         If myReportCriteria.isResidential Then
@@ -150,14 +150,14 @@ Partial Public Class frmReportWizard
                         End If
                 End Select
 
-            Case clsReportCriteria.eReportMode.Transaction
+            Case clsReportCriteria.eReportMode.eDeal
                 Select Case myReportCriteria.reportType
-                    Case clsReportCriteria.eReportType.FactSheet
+                    Case clsReportCriteria.eReportType.eIndividual
                         blnRead = frmHeader.loadTransFactSheet(myReportCriteria, Me, UserIsSalesperson)
                         frmHeader.Dispose()
-                    Case clsReportCriteria.eReportType.Short
+                    Case clsReportCriteria.eReportType.eShort
                         Dim bSeperateSheets As Boolean
-                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.TransactionLong
+                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.eTransDealByDeal
                         If chkSeparateSheets.Checked Then
                             bSeperateSheets = True
                         Else
@@ -165,10 +165,10 @@ Partial Public Class frmReportWizard
                         End If
                         blnRead = frmHeader.LoadTransReportShort(myReportCriteria, Me, bSeperateSheets)
 
-                    Case clsReportCriteria.eReportType.AvailReportNonIncome
+                    Case clsReportCriteria.eReportType.eAvailReportNonIncome
                         blnRead = frmHeader.LoadTransReportShort(myReportCriteria, Me, False)
-                    Case clsReportCriteria.eReportType.Long
-                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.TransactionShort
+                    Case clsReportCriteria.eReportType.eLong
+                        myReportCriteria.ReportName = clsReportCriteria.eReportNames.eTransDealByDeal
                         blnRead = frmHeader.LoadTransReportShort(myReportCriteria, Me, False)
                 End Select
         End Select

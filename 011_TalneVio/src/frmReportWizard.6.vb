@@ -23,8 +23,8 @@ Partial Public Class frmReportWizard
     ''' </summary>
     Private Function SaveTab(ByVal TabNum As clsReportCriteria.eReportTabs)
         Select Case TabNum
-            Case clsReportCriteria.eReportTabs.ReportModeType
-                If myReportCriteria.reportMode = clsReportCriteria.eReportMode.Commissions Then
+            Case clsReportCriteria.eReportTabs.eReportCriteriaOpt
+                If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
                     If optWithCommissions.Checked = True Then : myReportCriteria.withCommissions = True
                     Else : myReportCriteria.withCommissions = False
                     End If
@@ -39,19 +39,19 @@ Partial Public Class frmReportWizard
                     Else : myReportCriteria.isResidential = True
                     End If
                 End If
-            Case clsReportCriteria.eReportTabs.DealsFilter
-                If rdbLongReport.Checked = True Then : myReportCriteria.reportType = clsReportCriteria.eReportType.Single_Record
+            Case clsReportCriteria.eReportTabs.eTypeShortLong
+                If rdbLongReport.Checked = True Then : myReportCriteria.reportType = clsReportCriteria.eReportType.eLong
                 ElseIf rdbShortReport.Checked = True Then
-                    myReportCriteria.reportType = clsReportCriteria.eReportType.Multi_Record
-                    If myReportCriteria.reportMode = clsReportCriteria.eReportMode.Commissions Then
+                    myReportCriteria.reportType = clsReportCriteria.eReportType.eShort
+                    If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
                         ' Switching panels here changes what the ReportModeType save does next
                         ' time, because isResidential is only written while framePropertyType is
                         ' visible.
                         Me.frameCommissions.Visible = True : Me.framePropertyType.Visible = False
                     End If
                 End If
-                If myReportCriteria.reportMode = clsReportCriteria.eReportMode.Inventory Or _
-                myReportCriteria.reportMode = clsReportCriteria.eReportMode.Commissions Then
+                If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eInventory Or _
+                myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
                     If Me.chkBrokerage.Checked = True Then : myReportCriteria.brokerageSelected = True
                     Else : myReportCriteria.brokerageSelected = False
                     End If
@@ -79,13 +79,13 @@ Partial Public Class frmReportWizard
                     ' This report name overrides the checkboxes: it always saves as single-record
                     ' with brokerage only ("2"). It has to run after the list is built so that it
                     ' wins.
-                    If myReportCriteria.ReportName = clsReportCriteria.eReportNames.CommissionsMade Then : myReportCriteria.reportType = clsReportCriteria.eReportType.Single_Record
+                    If myReportCriteria.ReportName = clsReportCriteria.eReportNames.eSalespersonSummary Then : myReportCriteria.reportType = clsReportCriteria.eReportType.eLong
                         myReportCriteria.selectedDealTypes = CStr(2) : myReportCriteria.brokerageSelected = True
                     End If
                     Call LoadPropertyStatus()
                 End If
 
-            Case clsReportCriteria.eReportTabs.PropertyTypes
+            Case clsReportCriteria.eReportTabs.eCriteriaPropType
                 ' Every checked and none checked both mean no filter, stored as the "ALLSELECTED"
                 ' marker rather than a list of codes.
                 If (GridEx.AreAllCheckedInGridex(grdTypes, "Include?")) Or (GridEx.AreAllUnCheckedInGridex(grdTypes, "Include?")) Then
@@ -95,14 +95,14 @@ Partial Public Class frmReportWizard
 
                 ' House types are saved only for residential inventory or commissions reports; in
                 ' other modes selectedPropHouseTypes is left as it was.
-                If (myReportCriteria.reportMode = clsReportCriteria.eReportMode.Inventory And _
-myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsReportCriteria.eReportMode.Commissions) Then
+                If (myReportCriteria.reportMode = clsReportCriteria.eReportMode.eInventory And _
+myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions) Then
                     If (GridEx.AreAllCheckedInGridex(grdHouseTypes, "Include?")) Or (GridEx.AreAllUnCheckedInGridex(grdHouseTypes, "Include?")) Then
                         myReportCriteria.selectedPropHouseTypes = "ALLSELECTED"
                     Else : myReportCriteria.selectedPropHouseTypes = GridEx.GetGridExSelectedItemString(grdHouseTypes, "HiddenUC", "Include?")
                     End If
                 End If
-            Case clsReportCriteria.eReportTabs.SelectedCities
+            Case clsReportCriteria.eReportTabs.eCityState
                 ' Cities are free text and are passed on as typed. An empty box means all cities.
                 If Len(txtCities.Text) > 0 Then : myReportCriteria.selectedCities = txtCities.Text
                 Else : myReportCriteria.selectedCities = "ALLSELECTED"
@@ -112,7 +112,7 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                     myReportCriteria.selectedStates = "ALLSELECTED"
                 Else : myReportCriteria.selectedStates = GridEx.GetGridExSelectedItemString(grdStates, "Statecode", "Include?")
                 End If
-            Case clsReportCriteria.eReportTabs.SalespeopleFilter
+            Case clsReportCriteria.eReportTabs.eSalespeople
                 Dim objTeams As New SRBusinessLogic.SRBLTeams
                 Dim teamMembers As New DataTable
                 Dim i As Integer
@@ -161,7 +161,7 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                                         IIf(optSalespeopleInDealCommis.Checked = True, 2, _
                                         IIf(optSalespeopleBoth.Checked = True, 3, 0)))
                 myReportCriteria.separateSheets = Me.chkSeparateSheets.Checked
-            Case clsReportCriteria.eReportTabs.Status
+            Case clsReportCriteria.eReportTabs.eTransStatus
                 If (GridEx.AreAllCheckedInGridex(grdStatus, "Include?")) Or (GridEx.AreAllUnCheckedInGridex(grdStatus, "Include?")) Then
                     myReportCriteria.selectedStatus = "ALLSELECTED"
                 Else : myReportCriteria.selectedStatus = GridEx.GetGridExSelectedItemString(grdStatus, "HiddenUC", "Include?")
@@ -179,12 +179,12 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                 myReportCriteria.StatusChangedFromDate = CType(cmbStatusChangedDateFrom.Value, String)
                 Dim statusChangedToDate As String = CStr(FormatDateTime(cmbStatusChangedDateTo.Value, vbShortDate))
                 myReportCriteria.StatusChangedToDate = CStr(statusChangedToDate & " 11:59:59 PM")
-            Case clsReportCriteria.eReportTabs.MainContact
+            Case clsReportCriteria.eReportTabs.eMainContact
                 If (GridEx.AreAllCheckedInGridex(grdMainContact, "Include?")) Or (GridEx.AreAllUnCheckedInGridex(grdMainContact, "Include?")) Then
                     myReportCriteria.selectedMainContact = "ALLSELECTED"
                 Else : myReportCriteria.selectedMainContact = GridEx.GetGridExSelectedItemString(grdMainContact, "HiddenUC", "Include?")
                 End If
-            Case clsReportCriteria.eReportTabs.BanksFilter
+            Case clsReportCriteria.eReportTabs.eBanks
                 If (GridEx.AreAllCheckedInGridex(grdBanks, "Include?")) Or (GridEx.AreAllUnCheckedInGridex(grdBanks, "Include?")) Then
                     myReportCriteria.selectedBanks = "ALLSELECTED"
                 Else : myReportCriteria.selectedBanks = GridEx.GetGridExSelectedItemString(grdBanks, "HiddenUC", "Include?")
@@ -202,10 +202,10 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                         myReportCriteria.ExpectedClosingDateSelected = False
                     End If
                 End If
-            Case clsReportCriteria.eReportTabs.PhotosFilter
+            Case clsReportCriteria.eReportTabs.ePhotos
                 ' Photos are not folded into "ALLSELECTED"; only the checked items are stored.
                 myReportCriteria.selectedPhotos = GridEx.GetGridExSelectedItemString(Me.grdPhotos, "HiddenUC", "Include?")
-            Case clsReportCriteria.eReportTabs.SortBy
+            Case clsReportCriteria.eReportTabs.eSorting
                 ' Sorting is saved only when at least one deal type is checked. Otherwise SortBy
                 ' keeps its previous value.
                 If Me.chkBrokerage.Checked <> False Or Me.chkFinancing.Checked <> False Or Me.chkLeasing.Checked <> False Then
@@ -248,7 +248,7 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                         myReportCriteria.SortBy = strAddendedSortByText1 & "," & strAddendedSortByText2 & "," & strAddendedSortByText3
                     End If
                 End If
-            Case clsReportCriteria.eReportTabs.ContactsFilter
+            Case clsReportCriteria.eReportTabs.eContactGrouping
                 ' 1 = all, 2 = mine, 3 = others. If no option is checked, the previous value
                 ' stays.
                 If optAllContacts.Checked = True Then : myReportCriteria.ContactGroupToPrint = 1
@@ -268,7 +268,7 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                 Else
                     myReportCriteria.SelectedUsers = User.GetIdsForAllContactsLists(ZallaLix.clsSYSATRAGlobal.dsSupervisorsAndAssistants, FenriLio.PublicVariables.CurrentUserID)
                 End If
-            Case clsReportCriteria.eReportTabs.ReportCreation
+            Case clsReportCriteria.eReportTabs.ePrint
             Case Else
         End Select
     End Function

@@ -10,6 +10,12 @@ Public Class clsReportCriteria
         eProperty '1
         eDeal  '2
         eCalculator '3
+        eFeaturedProperty
+        ePropertyWithPerformance
+        eExecutiveSummary
+        eInventory
+        eCommissions
+        eUsualMode
     End Enum
 
     ''' <summary>
@@ -41,11 +47,18 @@ Public Class clsReportCriteria
     ''' Values run from 1 to 5, so eList = 5.
     ''' </summary>
     Public Enum eReportType
+        eNotSet = 0
         eShort = 1
         eLong
         eIndividual
         eIndividualWithPhotos
         eList
+        eFeaturedProperty
+        eCoverPresentation
+        eTransactionReport
+        eFullCommercialTransaction
+        eFullResidentialTransaction
+        eAvailReportNonIncome
     End Enum
 
     Public Enum eDealReportType
@@ -85,6 +98,11 @@ Public Class clsReportCriteria
         eSorting
         eContactGrouping
         ePrint
+        eBrochure
+        ePresentations
+        eExecutiveSummary
+        eOptions
+        ePerformance
     End Enum
 
     Public ReportCriteriaUC As Integer ' store the uc
