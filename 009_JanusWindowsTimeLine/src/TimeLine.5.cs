@@ -122,7 +122,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void ApplyVisualStyle(TimeLineFormatStyle formatStyle, VisualStyle visualStyle)
         {
-            if (formatStyle.aih != visualStyle)
+            if (formatStyle.visualStyle != visualStyle)
             {
                 formatStyle.SetVisualStyle(visualStyle);
             }
@@ -1115,7 +1115,7 @@ namespace Janus.Windows.TimeLine
                     if (row != null && (!row.FitsParentGroup() || groups.Count <= 0))
                     {
                         row.RemoveFromParent();
-                        row.a(groupBuilder);
+                        row.Parent = groupBuilder;
                         if (groups.Count <= 0)
                         {
                             groupBuilder.Children.Add(row);
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.TimeLine
             if (row != null && (!row.FitsParentGroup() || groups.Count <= 0))
             {
                 row.RemoveFromParent();
-                row.a(groupBuilder);
+                row.Parent = groupBuilder;
                 if (groups.Count <= 0)
                 {
                     groupBuilder.Children.Add(row);

@@ -83,7 +83,7 @@ namespace Janus.Windows.TimeLine
                 }
                 if ((object)style.BackgroundImage != null)
                 {
-                    timeLine.a(g, bounds, style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
+                    timeLine.DrawBackgroundImage(g, bounds, style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
                 }
             }
             else
@@ -118,7 +118,7 @@ namespace Janus.Windows.TimeLine
                 }
                 if ((object)style.BackgroundImage != null)
                 {
-                    this.TimeLine.a(g, System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds), style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
+                    this.TimeLine.DrawBackgroundImage(g, System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds), style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
                 }
             }
             else
@@ -864,7 +864,7 @@ namespace Janus.Windows.TimeLine
                 groupRow = new Janus.Windows.TimeLine.Internal.RowInfo(RowType.Group, node, parent);
                 groupRow.GroupIndex = nodes.Group.Index;
                 rows.Add(groupRow);
-                if (node.a() != null)
+                if (node.Record != null)
                 {
                     AddGroupRows(g, node.Children, groupRow);
                 }
@@ -895,7 +895,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private void CalculateScaleOffset(System.Drawing.Graphics g)
         {
-            firstPosition = timeLine.a(timeLine.MinDate, pageStartDate);
+            firstPosition = timeLine.DateTimeToPixelX(timeLine.MinDate, pageStartDate);
             scaleOffset = printBounds.Left;
             System.DateTime intervalStart;
             // intervalStart is the tier boundary at or before pageStartDate. The gap between the
@@ -978,8 +978,8 @@ namespace Janus.Windows.TimeLine
                     break;
             }
             // lastPosition closes the window that IsVisibleOnPage tests items against.
-            lastPosition = timeLine.a(timeLine.MinDate, pageEndDate);
-            d();
+            lastPosition = timeLine.DateTimeToPixelX(timeLine.MinDate, pageEndDate);
+            CollectPageItems();
         }
 
         /// <summary>
@@ -1152,6 +1152,34 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Occurs when adjusts the items on the TimeLine's client area.
         /// </summary>
+        /// <summary>
+        /// Collects the printed items that fall in the page's window (IsVisibleOnPage) and places
+        /// them: across from their position against the page's first position, down from their
+        /// printed row.
+        /// </summary>
+        private void CollectPageItems()
+        {
+            items = new System.Collections.ArrayList();
+            if (printedItems == null)
+            {
+                return;
+            }
+            int top = ((ScrollableBase)timeLine).Margin + printBounds.Top + 1;
+            foreach (TimeLineItem item in printedItems)
+            {
+                if (!IsVisibleOnPage(item.Position, item.LaneEnd))
+                {
+                    continue;
+                }
+                float left = scaleOffset + (float)((item.Position - firstPosition) * intervalWidth);
+                float width = (float)((item.LaneEnd - item.Position) * intervalWidth);
+                int row = item.FirstRow + item.Lane - currentRow;
+                item.proposedLayoutRectangle = new System.Drawing.RectangleF(left, top + row * (rowHeight - 1), width, rowHeight - 1);
+                item.RowItemWidth = (int)(item.RealDuration * intervalWidth);
+                items.Add(item);
+            }
+        }
+
         private void MoveItemsUp()
         {
             foreach (TimeLineItem item in items)
@@ -1175,7 +1203,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                this.e();
+                this.MoveItemsUp();
             }
 
             // The page counter is 1-based and advances before the range check. Pages outside a
@@ -1235,7 +1263,7 @@ namespace Janus.Windows.TimeLine
                 format.Trimming = StringTrimming.EllipsisCharacter;
                 // The pair of bitmaps is built only once and cached on the control. Later pages
                 // reuse it.
-                if (timeLine.R() && timeLine.dragHelper == null)
+                if (timeLine.IsThemed && timeLine.dragHelper == null)
                 {
                     System.Drawing.Bitmap firstBitmap = new Bitmap(typeof(TimeLine), global::b.a("ᒵᓎᓏᓝᓁᒹᒗᓋᓖᓙ"));
                     System.Drawing.Bitmap secondBitmap = new Bitmap(typeof(TimeLine), global::b.a("ᒻᓒᓐᓑᓝᓁᒹᒗᓋᓖᓙ"));
@@ -1246,7 +1274,7 @@ namespace Janus.Windows.TimeLine
                 }
                 if (grayShading)
                 {
-                    timeLine.a(e.Graphics, printBounds, timeLine.BackgroundImage, bounds, pageStartDate, intervalWidth, (int)scaleOffset - printBounds.Left);
+                    timeLine.PaintBackground(e.Graphics, printBounds, timeLine.BackgroundImage, bounds, pageStartDate, intervalWidth, (int)scaleOffset - printBounds.Left);
                 }
                 // The paint order matters. The background and grid go first, then rows and
                 // headers, then the scale over the top band. Items come last so they sit above
@@ -1356,7 +1384,7 @@ namespace Janus.Windows.TimeLine
                         // style. The last image index set wins.
                         foreach (TimeLineFormatCondition condition in TimeLine.FormatConditions)
                         {
-                            if (condition.Enabled && condition.a(item))
+                            if (condition.Enabled && condition.IsValid(item))
                             {
                                 if (condition.ImageIndex != -1)
                                 {
@@ -1396,7 +1424,7 @@ namespace Janus.Windows.TimeLine
                         {
                             imageIndex = item.ImageIndex;
                         }
-                        timeLine.a(g, stringFormat, item, imageIndex, itemsLeft, style, itemBarStyle, bounds);
+                        timeLine.CreateExtraBuffer(g, stringFormat, item, imageIndex, itemsLeft, style, itemBarStyle, bounds);
                         if (!grayShading)
                         {
                             Utilities.DrawRectangleBorder(g, Pens.Black, Utilities.ToRectangle(item.proposedLayoutRectangle));
@@ -1494,7 +1522,7 @@ namespace Janus.Windows.TimeLine
                 pen = new Pen(Color.Black);
             }
 
-            if (TimeLine.GridLineStyle == TimeLineGridLineStyle.Dash)
+            if (TimeLine.GridLineStyle == GridLineStyle.SmallDots)
             {
                 pen.DashStyle = DashStyle.Dot;
             }
@@ -1653,7 +1681,7 @@ namespace Janus.Windows.TimeLine
         {
             object value = row.Node.Item;
             int level = group.Index;
-            TimeLineGroupRow groupRow = timeLine.a(value, level, row.Parent);
+            TimeLineGroupRow groupRow = timeLine.GetGroupRow(value, level, row.Parent);
             int left = area.Left + timeLine.GroupIndent * level;
             System.Drawing.Rectangle rowBounds = new Rectangle(left, top, area.Width + 1, rowHeight);
             // The 14 px expand box is centred in the indent column and in the row. For example, an
@@ -1708,7 +1736,7 @@ namespace Janus.Windows.TimeLine
                 }
                 if ((object)parentStyle.BackgroundImage != null)
                 {
-                    timeLine.a(g, fillBounds, parentStyle.BackgroundImage, parentStyle.BackgroundImageDrawMode, indentBounds);
+                    timeLine.DrawBackgroundImage(g, fillBounds, parentStyle.BackgroundImage, parentStyle.BackgroundImageDrawMode, indentBounds);
                 }
                 parentStyle.ResetCache();
                 for (int lineIndex = level - 1; lineIndex > 0; lineIndex--)
@@ -1724,7 +1752,7 @@ namespace Janus.Windows.TimeLine
             }
             if ((object)style.BackgroundImage != null)
             {
-                timeLine.a(g, rowBounds, style.BackgroundImage, style.BackgroundImageDrawMode, bounds);
+                timeLine.DrawBackgroundImage(g, rowBounds, style.BackgroundImage, style.BackgroundImageDrawMode, bounds);
             }
             // The first row on a page gets no top line, since the scale's bottom line already
             // serves.
@@ -1742,7 +1770,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            System.Drawing.Image image = timeLine.b(groupRow);
+            System.Drawing.Image image = timeLine.GetImageByGroupRow(groupRow);
             if ((object)image != null)
             {
                 System.Drawing.Size imageSize = image.Size;
@@ -1832,7 +1860,7 @@ namespace Janus.Windows.TimeLine
                 {
                     backColor = style.BackColorGradient;
                 }
-                timeLine.hs.a(g, headerBounds, false, false, timeLine.HeaderAppearance, backColor, brush);
+                timeLine.ScrollBarStyle.DrawButton(g, headerBounds, false, false, timeLine.HeaderAppearance, backColor, brush);
             }
             else
             {
@@ -1847,7 +1875,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            System.Drawing.Image image = timeLine.b(groupRow);
+            System.Drawing.Image image = timeLine.GetImageByGroupRow(groupRow);
             if ((object)image != null)
             {
                 System.Drawing.Size imageSize = image.Size;
@@ -1867,7 +1895,7 @@ namespace Janus.Windows.TimeLine
 
             if (timeLine.AllowExpandRowHeader && PrintExpandBox)
             {
-                PaintExpandBox(g, expandBounds, style, row.Node.c(), true);
+                PaintExpandBox(g, expandBounds, style, row.Node.Expanded, true);
             }
         }
 
@@ -1883,7 +1911,7 @@ namespace Janus.Windows.TimeLine
         {
             if (grayShading)
             {
-                timeLine.a(g, area, timeLine.HeaderAppearance, style, VisualStyle.Standard, expanded, isHeader, false, false);
+                timeLine.DrawExpanderButton(g, area, timeLine.HeaderAppearance, style, VisualStyle.Standard, expanded, isHeader, false, false);
                 return;
             }
             // In monochrome the box is drawn by hand: a 10 px square centred in the area, inset 2

@@ -359,7 +359,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			foreach (RowNode node in this.innerList)
 			{
-				if (node.Record.rowIndex == index)
+				if (node.Record.ownerIndex == index)
 					return node;
 			}
 
