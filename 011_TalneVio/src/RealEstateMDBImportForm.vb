@@ -275,23 +275,23 @@ InvalidTab:
                 settings.UserLogin = Global.FenriLio.PublicVariables.CurrentUserID
 
                 If Me.optExtraDoNotImport.Checked Then
-                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eExtraFieldSetting_DoNotImport
+                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eDontAddExtraFields
                 ElseIf Me.optExtraImportAsCustomFields.Checked Then
-                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eExtraFieldSetting_ImportAsCustomFields
+                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eAddAsCustomFields
                 ElseIf Me.optExtraImportToNotes.Checked Then
-                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eExtraFieldSetting_ImportToNotes
+                    settings.extrafieldsetting = SRVB6DataImport.SRVB6DataImport.eExtraFieldSetting.eAddToNotes
                 End If
 
                 If Me.optDocsDoNotImport.Checked Then
-                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDocImportType_DoNotImport
+                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDoNotImport
                 ElseIf Me.optSystemLink.Checked Then
-                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDocImportType_SystemLink
+                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eSystemHardLink
                 ElseIf Me.optSystemCopy.Checked Then
-                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDocImportType_SystemCopy
+                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eSystemCopy
                 ElseIf Me.optSystemMove.Checked Then
-                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDocImportType_SystemMove
+                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eSystemMove
                 ElseIf Me.optUserCopy.Checked Then
-                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eDocImportType_User
+                    settings.docimporttype = SRVB6DataImport.SRVB6DataImport.eDocImportType.eUserCopy
                 End If
 
                 settings.docpath = Global.FenriLio.PublicVariables.locations.Documents
