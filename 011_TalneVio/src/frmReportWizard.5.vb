@@ -141,7 +141,7 @@ Partial Public Class frmReportWizard
                             blnRead = frmHeader.loadPropFactSheet(myReportCriteria, Me)
                         End If
                         frmHeader.Dispose()
-                    Case clsReportCriteria.eReportType.eIndividual
+                    Case clsReportCriteria.eReportType.eResidentialFactSheet
                         ' A residential fact sheet runs only when isResidential is set. Otherwise
                         ' no report is produced and blnRead stays False.
                         If myReportCriteria.isResidential Then

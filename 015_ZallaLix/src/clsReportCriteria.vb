@@ -59,6 +59,7 @@ Public Class clsReportCriteria
         eFullCommercialTransaction
         eFullResidentialTransaction
         eAvailReportNonIncome
+        eResidentialFactSheet
     End Enum
 
     Public Enum eDealReportType
