@@ -628,7 +628,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				else
 				{
-					buttonContainerRect = PaintHelper.DrawFlatBorder(g, this.dropDownVisualStyle.BorderPen(), buttonContainerRect);	
+					buttonContainerRect = PaintHelper.DrawFlatBorder(g, this.dropDownVisualStyle.Border, buttonContainerRect);	
 					PaintHelper.DrawFlatBorder(g,SystemPens.ControlLightLight,buttonContainerRect);
 				}
 			}
@@ -772,7 +772,7 @@ namespace Janus.Windows.CalendarCombo
 				this.transparentBrush = new SolidBrush(BackColor);				
 				graphics.FillRectangle (this.transparentBrush,ClientRectangle);
 
-				CalendarBackgroundStyle bSAux = CalendarBackgroundStyle.GetGlobalCalendarBackgroundStyle(monthBackgroundStyle);
+				CalendarBackgroundStyle bSAux = CalendarBackgroundStyle.CreateEffective(monthBackgroundStyle);
 				CalendarFormatStyle hSAux = CalendarFormatStyle.GetGlobalCalendarFormatStyle(headerFormatStyle);
 				graphics.FillRectangle (bSAux.BackgroundBrush (ClientRectangle, 255), e.ClipRectangle);
 
@@ -1333,7 +1333,7 @@ namespace Janus.Windows.CalendarCombo
 				if(bitmap!=null)
 				{
 					bitmap.MakeTransparent(Color.Magenta);
-					dropDownVisualStyle.PaintBitmap(graphics, bitmap, rectangle, arrowColor, direction, this.gap.Width / 2);
+					dropDownVisualStyle.DrawAdjustImage(graphics, bitmap, rectangle, arrowColor, direction, this.gap.Width / 2);
 				}
 			}
 			else
@@ -1417,7 +1417,7 @@ namespace Janus.Windows.CalendarCombo
             CS.ControlColor = monthFS.BackColor;
             CS.ButtonAppearance = this.headerAppearance;
 
-            CS.PaintButtonShape(g, r, (day == this.mouseOverShape), false, monthFS.BackgroundBrush(r), null);
+            CS.DrawButton(g, r, (day == this.mouseOverShape), false, monthFS.BackgroundBrush(r), null);
             CS.Dispose();
             CS = null;
         }

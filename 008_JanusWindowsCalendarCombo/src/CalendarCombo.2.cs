@@ -58,7 +58,7 @@ namespace Janus.Windows.CalendarCombo
 				int x = text.Left;
 				foreach (DateElement element in elements)
 				{
-					string value = element.GetText(currentValue, false);
+					string value = element.GetDisplayText(currentValue, false);
 					int width = (int)Math.Ceiling(graphics.MeasureString(value, Font, PointF.Empty, element.DrawFormat).Width);
 					element.Bounds = new Rectangle(x, text.Top, width, text.Height);
 					x += width;

@@ -403,10 +403,10 @@ namespace Janus.Windows.CalendarCombo
 				ParseText();
 				if(this.EditStyle == EditStyle.Masked && currentElement != null)
 				{
-					currentValue = currentElement.GetEditedValue(currentValue);
-					currentElement.SetEditing(false);
-					currentElement.LoadValue(currentValue);
-					currentElement.SetEditing(true);
+					currentValue = currentElement.ApplyInput(currentValue);
+					currentElement.Selected = false;
+					currentElement.SetDate(currentValue);
+					currentElement.Selected = true;
 				}
 				if (IsNullDate && nullValue != null && nullValue is System.DateTime)
 				{
@@ -849,11 +849,11 @@ namespace Janus.Windows.CalendarCombo
 				foreach(DateElement jElem in elements)
 				{
 					Rectangle cDraw=Rectangle.Inflate(jElem.Bounds,0,0);
-					string cString=jElem.GetText(currentValue,isNullDate);
+					string cString=jElem.GetDisplayText(currentValue,isNullDate);
 					StringFormat cFormat=jElem.DrawFormat;
 					if(RightToLeft==RightToLeft.Yes)
 						cFormat.FormatFlags|=StringFormatFlags.DirectionRightToLeft;
-					if(jElem.IsEditing() && Focused)
+					if(jElem.Selected && Focused)
 					{
 						if(!showCheckBox || isChecked)
 						{
@@ -1024,7 +1024,7 @@ namespace Janus.Windows.CalendarCombo
 						
                         if (!useThemes || themedAreas == ThemedArea.None)
                         {
-                            if (buttonsStyle.IsHotTracking() && hotButton != null && hotButton != checkBoxButton)
+                            if (buttonsStyle.IsFlatOrPopUp && hotButton != null && hotButton != checkBoxButton)
                             {
                                 // Mouse over the high-level button.
                                 hotButton.Draw(e.Graphics, buttonsStyle, Enabled, hover, dropped, this.VisualStyle == VisualStyle.Office2003 && IsBorderVisible(), GetFlatBorderPen(), borderWidth > 0, this.VisualStyle == VisualStyle.Office2003);
@@ -1074,11 +1074,11 @@ namespace Janus.Windows.CalendarCombo
 					{
 						if(checkBoxButton.IsPressed())
 						{
-							cColor=new LinearGradientBrush(cRect,officeColors.PressedBeginColor,officeColors.PressedEndColor,LinearGradientMode.Vertical);
+							cColor=new LinearGradientBrush(cRect,officeColors.HotPressedBegin,officeColors.HotPressedEnd,LinearGradientMode.Vertical);
 						}
 						else
 						{
-							cColor=new LinearGradientBrush(cRect,officeColors.HotBeginColor,officeColors.HotEndColor,LinearGradientMode.Vertical);
+							cColor=new LinearGradientBrush(cRect,officeColors.HotBegin,officeColors.HotEnd,LinearGradientMode.Vertical);
 						}
 					}
 					else
@@ -1535,8 +1535,8 @@ namespace Janus.Windows.CalendarCombo
 					// currentElement is cleared before Value is assigned, so SetValueCore's
 					// reselect of the current element finds null and does nothing instead of
 					// re-entering this method.
-					DateTime cfrom=currentElement.GetEditedValue(currentValue);
-					currentElement.SetEditing(false);
+					DateTime cfrom=currentElement.ApplyInput(currentValue);
+					currentElement.Selected = false;
 					currentElement=null;
 					Value=cfrom;
 				}
@@ -1552,8 +1552,8 @@ namespace Janus.Windows.CalendarCombo
 				}
 				if(currentElement!=null)
 				{
-					currentElement.LoadValue(currentValue);
-					currentElement.SetEditing(true);
+					currentElement.SetDate(currentValue);
+					currentElement.Selected = true;
 				}
 				InvalidateLayout();
 			}
@@ -1718,7 +1718,7 @@ namespace Janus.Windows.CalendarCombo
 								// Typing into a null date is applied against today. Once the
 								// element accepts the character, today becomes the base value and
 								// the null flag is cleared.
-								if (currentElement.ProcessChar(e.KeyChar,DateTime.Today))
+								if (currentElement.ProcessKey(e.KeyChar,DateTime.Today))
 								{
 									if(IsNullDate)
 										currentValue=DateTime.Today;
@@ -1749,7 +1749,7 @@ namespace Janus.Windows.CalendarCombo
 							}
 							else
 							{
-								if(currentElement.ProcessChar(e.KeyChar,currentValue))
+								if(currentElement.ProcessKey(e.KeyChar,currentValue))
 								{
 									Invalidate();
 								}

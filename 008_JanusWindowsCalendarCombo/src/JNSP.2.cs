@@ -34,39 +34,9 @@ namespace Janus.Windows.CalendarCombo
 			get { return GradientEnd; }
 		}
 
-		internal Color HotBeginColor
-		{
-			get { return HotBegin; }
-		}
-
-		internal Color HotEndColor
-		{
-			get { return HotEnd; }
-		}
-
-		internal Color PressedBeginColor
-		{
-			get { return HotPressedBegin; }
-		}
-
-		internal Color PressedEndColor
-		{
-			get { return HotPressedEnd; }
-		}
-
-		internal Pen BorderPen()
-		{
-			return Border;
-		}
-
 		internal void ReleaseResources()
 		{
 			Dispose();
-		}
-
-		internal void PaintBitmap(Graphics graphics, Image image, Rectangle bounds, Color color, int direction, int spaceTop)
-		{
-			DrawAdjustImage(graphics, image, bounds, color, direction, spaceTop);
 		}
 
 		internal void DrawButton(Graphics graphics, Rectangle gradientBounds, Rectangle bounds, bool hot, bool pressed, bool enabled, bool leftColor, bool border, bool inflateBorder)

@@ -63,11 +63,6 @@ namespace Janus.Windows.CalendarCombo
 
 	public partial class CalendarBackgroundStyle
 	{
-		internal static CalendarBackgroundStyle GetGlobalCalendarBackgroundStyle(CalendarBackgroundStyle style)
-		{
-			return CreateEffective(style);
-		}
-
 		internal Brush BackgroundBrush(Rectangle bounds, int alpha)
 		{
 			return GetBrush(bounds, alpha);
@@ -91,11 +86,6 @@ namespace Janus.Windows.CalendarCombo
 			DrawArrow(graphics, bounds, direction, pressed, hot, enabled);
 		}
 
-		internal Rectangle PaintButtonShape(Graphics graphics, Rectangle bounds, bool hover, bool pressed, Brush brush, Pen pen)
-		{
-			return DrawButton(graphics, bounds, hover, pressed, brush, pen);
-		}
-
 		internal Pen HighLight
 		{
 			get { return HoverBorderPen; }
@@ -104,12 +94,6 @@ namespace Janus.Windows.CalendarCombo
 		internal Brush TextBrush()
 		{
 			return ControlTextBrush;
-		}
-
-		/// <summary>Flat looks track the hot button.</summary>
-		internal bool IsHotTracking()
-		{
-			return IsFlatOrPopUp;
 		}
 
 		internal void SetVisualStyle(VisualStyle visualStyle)
