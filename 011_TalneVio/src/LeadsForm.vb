@@ -18,10 +18,8 @@ Public Class LeadsForm
 
     End Sub
 
-    Public Shared Sub OpenForm()
-        Dim f As New LeadsForm
-        f.RefreshLeadList()
-        f.Show()
+    Private Sub LeadsForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        RefreshLeadList()
     End Sub
 
     ''' <summary>
