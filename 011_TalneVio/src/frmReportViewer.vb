@@ -884,6 +884,94 @@ Public Class frmReportViewer
         End If
         Return ds
     End Function
+    ''' <summary>
+    ''' The list reports the wizard runs by report name alone: the contact information sheet,
+    ''' the residential property lists, the salesperson and status summaries, the pipeline (all
+    ''' from loadGeneralDataset) and a property's rent roll (from LoadRentRollDataset).
+    ''' </summary>
+    Public Function loadGenericReport(ByVal pReportCriteria As ZallaLix.clsReportCriteria, ByVal f As frmReportWizard) As Boolean
+        Dim myReport As New ReportDocument
+        Dim ds As DataSet
+        result = False
+        myReportCriteria = pReportCriteria
+        myReportWizard = f
+
+        Select Case pReportCriteria.ReportName
+            Case clsReportCriteria.eReportNames.eContactInfo
+                myReportNameEnum = eReportNames.eIndividualContact
+                ReportName = "ContactInfo"
+                lblReportName.Text = "Contact Information"
+            Case clsReportCriteria.eReportNames.eResidentialPropertyLong
+                myReportNameEnum = eReportNames.eLongProperty
+                ReportName = "ResidentialPropertyLong"
+                lblReportName.Text = "Long Residential Property List Report"
+            Case clsReportCriteria.eReportNames.eResidentialPropertyShort
+                myReportNameEnum = eReportNames.eShortProperty
+                ReportName = "ResidentialPropertyShort"
+                lblReportName.Text = "Short Residential Property List Report"
+            Case clsReportCriteria.eReportNames.eSalespersonSummary
+                myReportNameEnum = eReportNames.eShortTransaction
+                ReportName = "SalespersonSummary"
+                lblReportName.Text = "Salesperson Summary"
+            Case clsReportCriteria.eReportNames.eStatusSummary
+                myReportNameEnum = eReportNames.eShortTransaction
+                ReportName = "StatusSummary"
+                lblReportName.Text = "Status Summary"
+            Case clsReportCriteria.eReportNames.eAcquisitionPipeline
+                myReportNameEnum = eReportNames.eAcquisitionPipeline
+                ReportName = "AcquisitionPipeline"
+                lblReportName.Text = "Acquisition Pipeline"
+            Case clsReportCriteria.eReportNames.eRentRoll
+                myReportNameEnum = eReportNames.eIndividualProperty
+                ReportName = "RentRoll"
+                lblReportName.Text = "Rent Roll"
+        End Select
+        myReport.Load(ReportPath & "\rpt" & ReportName & ".rpt")
+
+        If pReportCriteria.ReportName = clsReportCriteria.eReportNames.eRentRoll Then
+            ds = LoadRentRollDataset(pReportCriteria)
+        Else
+            ds = loadGeneralDataset(pReportCriteria)
+        End If
+        If Not ds Is Nothing AndAlso ds.Tables(MyCurrentTableName).Rows.Count = 0 Then
+            ZallaLix.clsSYSATRAGlobal.reportNoRowsReturned = True
+        End If
+        myReport.SetDataSource(ds)
+        result = FinishReport(myReport)
+        myReport = Nothing
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' The deal-by-deal list (the data layer's report type 1) or, with separatesheets, each deal on
+    ''' a sheet of its own (report type 3).
+    ''' </summary>
+    Public Function LoadTransReportShort(ByVal pReportCriteria As ZallaLix.clsReportCriteria, ByVal f As frmReportWizard, ByVal separatesheets As Boolean) As Boolean
+        Dim myReport As New ReportDocument
+        Dim ds As dsTransactionsList
+        Dim dealreporttype As clsReportCriteria.eDealReportType
+        result = False
+        myReportCriteria = pReportCriteria
+        myReportWizard = f
+
+        If separatesheets Then
+            dealreporttype = clsReportCriteria.eDealReportType.eSeparateSheets
+            myReportNameEnum = eReportNames.eLongTransaction
+            ReportName = "TransactionSeparateSheets"
+        Else
+            dealreporttype = clsReportCriteria.eDealReportType.eRegularReport
+            myReportNameEnum = eReportNames.eShortTransaction
+            ReportName = "TransactionShort"
+        End If
+        lblReportName.Text = "Deal by Deal Report"
+        myReport.Load(ReportPath & "\rpt" & ReportName & ".rpt")
+        ds = loadTransShortDataset(pReportCriteria, dealreporttype)
+        myReport.SetDataSource(ds)
+        result = FinishReport(myReport)
+        myReport = Nothing
+        Return result
+    End Function
+
     Public Function loadTransFactSheet(ByVal pReportCriteria As ZallaLix.clsReportCriteria, ByVal f As frmReportWizard, ByVal UserIsSalesperson As Boolean) As Boolean
         Dim myReport As New ReportDocument
         Dim ds As New dsTransactions
