@@ -1761,6 +1761,12 @@ namespace Janus.Windows.TimeLine
 		/// Sizes the control to hold its grid of months (one by one unless set) laid out like
 		/// the sample month, plus the border.
 		/// </summary>
+		/// <summary>
+		/// The drop-down designer's setting for showing the licence message; the licence check
+		/// itself does not read it.
+		/// </summary>
+		internal bool LicenseMessageShown;
+
 		internal void ComputeDroppedControlSize()
 		{
 			this.columns = Math.Max(this.columns, 1);

@@ -385,7 +385,7 @@ namespace Janus.Windows.TimeLine
                     }
 
                     if (field != null) {
-                        return field.TimeLine;
+                        return this.field.TimeLine;
                     }
 
                     return tg;                    

@@ -31,6 +31,14 @@ namespace Janus.Windows.TimeLine
 		/// the rows of every level are listed.
 		/// </summary>
 		internal System.Windows.Forms.Control GroupHeaderPanel = null;
+
+		/// <summary>
+		/// True when the group's field is one of the given TimeLine's fields (or the group has none).
+		/// </summary>
+		internal bool CheckGroupExpressionField(TimeLine timeLine)
+		{
+			return this.Field == null || this.Field.TimeLine == timeLine;
+		}
 		private TimeLineFormatStyle formatStyle;
 
 		/// <summary>

@@ -34,9 +34,9 @@ namespace Janus.Windows.TimeLine.Design
 				    calendar.BorderStyle = BorderStyle.None;
 				    // The unboxing cast throws when the property value is not a DateTime, so the
 				    // editor only suits DateTime properties.
-				    calendar.SetValue((DateTime)value);
+				    calendar.CurrentDate = (DateTime)value;
 				    editorService.DropDownControl(calendar);
-				    value = calendar.GetValue();
+				    value = calendar.CurrentDate;
 				    return value;
 				}
 			}
@@ -56,7 +56,7 @@ namespace Janus.Windows.TimeLine.Design
 		{
 		    // Closes only when the release lands on a calendar hit-test target, so clicks
 		    // elsewhere in the drop-down keep it open.
-		    if (editorService != null && calendar.CalendarHitTest(e.X, e.Y, false) != null)
+		    if (editorService != null && calendar.GetDayInfoAt(e.X, e.Y, false) != null)
 				editorService.CloseDropDown();
 		}
 	}

@@ -128,7 +128,7 @@ namespace Janus.Windows.TimeLine.Design
 		{
 			// Without a valid license the checkbox stays disabled; the current flag is still
 			// recorded for the write-back on close.
-			if(!Janus.Windows.TimeLine.LicenseValidator.IsValid(false))
+			if(!new TimeLineLicenseProvider.LicenseParser(false).IsValid)
 				this.chkLicenseMessage.Enabled = false;
 			else if (this.calendar.LicenseMessageShown)
 			    this.chkLicenseMessage.Checked = this.calendar.LicenseMessageShown;

@@ -34,7 +34,7 @@ namespace Janus.Windows.TimeLine.Design
 		    }
 			// Any other non-null type throws on this cast.
 			TimeLineField field = (TimeLineField)value;
-			return "\"" + field.Caption + "\" (" + field.Key + ")";
+			return "\"" + field.Key + "\" (" + field.Key + ")";
 		}
 	}
 }

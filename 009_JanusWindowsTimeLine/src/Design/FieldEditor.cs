@@ -25,7 +25,7 @@ namespace Janus.Windows.TimeLine.Design
 		    {
 		        foreach (TimeLineField field in datasource.Fields)
 				{
-				    listBox.Items.Add(new ObjectName(field, "\"" + field.Caption + "\" (" + field.Key + ")"));
+				    listBox.Items.Add(new ObjectName(field, "\"" + field.Key + "\" (" + field.Key + ")"));
 				    if (field == value)
 				        index = listBox.Items.Count - 1;
 				}

@@ -7,7 +7,7 @@ namespace Janus.Windows.TimeLine.Design
 {
 	internal class FilterConditionDesigner : System.Windows.Forms.Form
 	{
-		private FilterConditionControl conditionControl;
+		private TimeLineFilterEditorPanel conditionControl;
 		private System.Windows.Forms.Button btnOk;
 		private System.Windows.Forms.Button btnCancel;
 		private JNSAA m_TimeLineBase;
@@ -40,7 +40,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// </summary>
 		private void InitializeComponent()
 		{
-		    this.conditionControl = new FilterConditionControl();
+		    this.conditionControl = new TimeLineFilterEditorPanel();
 		    this.btnOk = new System.Windows.Forms.Button();
 		    this.btnCancel = new System.Windows.Forms.Button();
 		    this.SuspendLayout();
@@ -48,13 +48,13 @@ namespace Janus.Windows.TimeLine.Design
             		                | System.Windows.Forms.AnchorStyles.Left) 
             		                | System.Windows.Forms.AnchorStyles.Right)));
             		    this.conditionControl.DockPadding.All = 1;
-            		    this.conditionControl.SetValue(null);
+            		    this.conditionControl.Filter = null;
             		    this.conditionControl.Font = new System.Drawing.Font("Segoe UI", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((System.Byte)(0)));
             		    this.conditionControl.Location = new System.Drawing.Point(0, 2);
             		    this.conditionControl.Name = "conditionControl";
             		    this.conditionControl.Size = new System.Drawing.Size(559, 293);
             		    this.conditionControl.TabIndex = 0;
-            		    this.conditionControl.SetTimeLine(null);
+            		    this.conditionControl.TimeLine = null;
             		    this.btnOk.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
             		    this.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK;
             		    this.btnOk.Location = new System.Drawing.Point(388, 297);
@@ -99,18 +99,18 @@ namespace Janus.Windows.TimeLine.Design
 		private void OnOkClick(object sender, System.EventArgs e)
 		{
 		    if (this.GetValue() != null)
-		        this.GetValue().OptimizeSource();
+		        this.GetValue().UpdateConditionsValues();
 		    this.Close();
 		}
 
 		public TimeLineFilterCondition GetValue()
 		{
-		    return conditionControl.GetValue();
+		    return conditionControl.Filter;
 		}
 
 		public void SetValue(TimeLineFilterCondition value)
 		{
-		    conditionControl.SetValue(value);
+		    conditionControl.Filter = value;
 		}
 
 		internal JNSAA GetTimeLine()
@@ -125,9 +125,9 @@ namespace Janus.Windows.TimeLine.Design
 		{
 		    m_TimeLineBase = value;
 		    if (m_TimeLineBase != null)
-				conditionControl.SetTimeLine(m_TimeLineBase.TimeLine);
+				conditionControl.TimeLine = m_TimeLineBase.TimeLine;
 		    else
-				conditionControl.SetTimeLine(null);
+				conditionControl.TimeLine = null;
 		}
 	}
 
@@ -203,9 +203,9 @@ namespace Janus.Windows.TimeLine.Design
 					brush.Dispose();
 					if (this.selectedCondition != this.condition) {
 						bool intersect = false;
-						// The selected span starts where Intersect's returned text ends and runs
+						// The selected span starts where the text up to it ends and runs
 						// for the length of the selected condition's text.
-						string text1 = condition.Intersect(selectedCondition, ref intersect);
+						string text1 = condition.ToString(selectedCondition, ref intersect);
 						string selectedText = this.selectedCondition.ToString();
 						f.SetMeasurableCharacterRanges(new CharacterRange[] { new CharacterRange(text1.Length, selectedText.Length) });
 						Region[] regions = e.Graphics.MeasureCharacterRanges(text, this.Font, textRect, f);

@@ -56,7 +56,7 @@ namespace Janus.Windows.TimeLine.Design
                     }
                 }
 
-                listBox.BorderStyle = BorderStyle.None;
+                listBox.BorderStyle = System.Windows.Forms.BorderStyle.None;
             }
             catch (Exception ex)
             {

@@ -240,9 +240,9 @@ namespace Janus.Windows.TimeLine.Design
 				FillFilterRow();
 				if (value != null)
 				{
-					if (value.QueryExpression == null)
+					if (value.ownerCollection == null)
 					{
-						// A condition without a query expression becomes the selected row as soon
+						// A top condition (in no collection) becomes the selected row as soon
 						// as it is shown.
 						this.CurrentSelected = true;
 					}
@@ -489,7 +489,7 @@ namespace Janus.Windows.TimeLine.Design
 			// ProcessFilter must run before UpdateEnabled so the child rows and logical combo
 			// boxes it adds are included when the controls are enabled or disabled.
 			ProcessFilter();
-			UpdateLayout();
+			PerformLayout();
 			UpdateEnabled();
 			update_expression = true;
 			Changed();
@@ -556,7 +556,7 @@ namespace Janus.Windows.TimeLine.Design
 				{
 					// Must match the condition in ProcessFilter, since GetUIC only finds combos
 					// that were created there.
-					if (! FilterCondition.Root || FilterCondition.Conditions.IndexOf(f) > 0)
+					if (! (FilterCondition.ownerCollection == null) || FilterCondition.Conditions.IndexOf(f) > 0)
 					{
 						JNSI c = GetUIC(f);
 						if (c != null)
@@ -586,7 +586,7 @@ namespace Janus.Windows.TimeLine.Design
 			RemoveFilters();
 			if (FilterCondition != null && FilterCondition.IsComposite)
 			{
-				NegationVisible = !FilterCondition.Root;
+				NegationVisible = !(FilterCondition.ownerCollection == null);
 				#region --- Iterate through filters and add the condition if necessary
 				// The vertical cursor starts below the row's own controls: 2 pixels, plus 24 when
 				// the condition controls are shown. For example, two children of height 24 under a
@@ -601,7 +601,7 @@ namespace Janus.Windows.TimeLine.Design
 					// The first child of a root composite has no join operator before it; every
 					// other child, and every child of a nested composite, gets an and/or/xor combo
 					// placed above its row.
-					if (! FilterCondition.Root || FilterCondition.Conditions.IndexOf(filter) > 0)
+					if (! (FilterCondition.ownerCollection == null) || FilterCondition.Conditions.IndexOf(filter) > 0)
 					{
 						yPos += 2;
 						JNSI jnsi = GetLogicalCombo(filter);
@@ -898,7 +898,7 @@ namespace Janus.Windows.TimeLine.Design
 			// only one of them, as chosen by comboBox5.
 			textBox1.Visible = op && comboBox5.c() == 0;
 			comboBox3.Visible = op && comboBox5.c() == 1;
-			this.UpdateLayout();
+			this.PerformLayout();
 			this.Changed();
 		}
 
@@ -909,7 +909,7 @@ namespace Janus.Windows.TimeLine.Design
 		protected override void OnResize(EventArgs e)
 		{
 			base.OnResize (e);
-			this.UpdateLayout();
+			this.PerformLayout();
 		}
 		/// <summary>
 		/// Fires when the parent of the Control changes.
@@ -918,7 +918,7 @@ namespace Janus.Windows.TimeLine.Design
 		protected override void OnParentChanged(EventArgs e)
 		{
 			base.OnParentChanged (e);
-			this.UpdateLayout();
+			this.PerformLayout();
 		}
 
 		private void Changed()
@@ -1063,7 +1063,7 @@ namespace Janus.Windows.TimeLine.Design
 		{
 			// A child row may have changed height, so layout is updated before the change is
 			// passed on to the parent.
-			this.UpdateLayout();
+			this.PerformLayout();
 			this.OnFilterChanged(e);
 		}
 

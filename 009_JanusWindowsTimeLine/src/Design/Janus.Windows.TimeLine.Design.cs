@@ -43,9 +43,9 @@ namespace Janus.Windows.TimeLine.Design
 					
 					ListBox lb = new ListBox();
 					lb.MouseUp+=new MouseEventHandler(this.ListBoxMouseUp);
-					// The flag passed is the negation of c1.u(). When it is false, the list holds
+					// The flag passed is the negation of c1.IsChangingDataSource. When it is false, the list holds
 					// only "(None)".
-					this.SetDataSourceFields(c1,(string)value , lb, !c1.u());
+					this.SetDataSourceFields(c1,(string)value , lb, !c1.IsChangingDataSource);
 					// Blocks until the drop-down closes, either by the mouse-up handler or by the
 					// user dismissing it.
 					m_editorService.DropDownControl(lb);
@@ -82,10 +82,10 @@ namespace Janus.Windows.TimeLine.Design
                         ListBox lb, bool isDataSourceAssigned)
 		{
 			int selIndex = -1;
-			if(isDataSourceAssigned && tl.o() !=null )
+			if(isDataSourceAssigned && tl.GetListManager() !=null )
 			{
 				PropertyDescriptorCollection ct = 
-				  ((BindingManagerBase) tl.o()).GetItemProperties();
+				  ((BindingManagerBase) tl.GetListManager()).GetItemProperties();
 				foreach(PropertyDescriptor ctd in ct)
 				{
 					// Properties whose type implements IList are left out, so child lists are not
@@ -110,7 +110,7 @@ namespace Janus.Windows.TimeLine.Design
 			else
 				lb.SelectedIndex = selIndex;
 			
-			lb.BorderStyle = BorderStyle.None;
+			lb.BorderStyle = System.Windows.Forms.BorderStyle.None;
 		}
 	}
 

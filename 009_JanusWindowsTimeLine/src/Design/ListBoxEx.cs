@@ -130,7 +130,7 @@ namespace Janus.Windows.TimeLine.Design
 
         protected override void OnPaint(PaintEventArgs e)
         {
-            _scrollbarStyle.DrawFlatRectangle(e.Graphics, base.ClientRectangle, _vertEnabled, _vertPressed);
+            _scrollbarStyle.DrawButton(e.Graphics, base.ClientRectangle, _vertEnabled, _vertPressed);
             Rectangle rectScrollArrow = base.ClientRectangle;
             // The arrow fills a strip 10 pixels wide on the right edge. The text area is then
             // shrunk by 2 pixels on every side and 6 more in width, so text does not overlap the

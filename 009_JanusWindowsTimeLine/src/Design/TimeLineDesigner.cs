@@ -424,7 +424,7 @@ namespace Janus.Windows.TimeLine.Design
                     return;
                 }
 
-                tflcg.parentConditionGroup.GroupConditions.RemoveCondition(tflcg);
+                tflcg.ownerCollection.RemoveCondition(tflcg);
                 this.filterGroup.SetFilter(this.filterGroup.GetFilter());
             }
         }

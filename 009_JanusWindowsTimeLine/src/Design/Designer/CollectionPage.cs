@@ -213,7 +213,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             for (int i = 0; i < this.elements.Count; i++)
             {
                 TimeLineFormatCondition item = (TimeLineFormatCondition)this.elements[i];
-                if (!item.CheckApplyTo(((TimeLineFormatConditionCollection)collection).tLine))
+                if (!item.IsValid(((TimeLineFormatConditionCollection)collection).tLine))
                 {
                     this.listBox.SelectedIndex = i;
                     MessageBox.Show("The applies to format condition with root " +
@@ -247,7 +247,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
                 // Each item is detached from its owner before AddRange. New items were already
                 // attached to this collection when they were created, and AddRange takes the array
                 // as it is.
-                obj.SetCollectionInternal(null);
+                obj.SetOwner(null);
             }
 			col.AddRange(objs);
 			((System.ComponentModel.ISupportInitialize)(col.tLine)).EndInit();
@@ -293,7 +293,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             foreach (TimeLineGroup obj in objs)
             {
                 // Groups are detached from their owner before AddRange, as format conditions are.
-                obj.Collection = null;
+                obj.groupCollection = null;
             }
 			col.AddRange(objs);
 			((System.ComponentModel.ISupportInitialize)(col.timeLine)).EndInit();
@@ -307,7 +307,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             for (int i = 0; i < this.elements.Count; i++)
             {
                 TimeLineGroupHeaderTotal item = (TimeLineGroupHeaderTotal)this.elements[i];
-                if (!item.CheckFieldKey(t))
+                if (!item.IsValid(t))
                 {
                     this.listBox.SelectedIndex = i;
                     MessageBox.Show("The group header total item has the field key null."
@@ -361,7 +361,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
                 // the check.
                 if (item.FilterCondition != null)
                 {
-					if (!item.FilterCondition.CheckGroupExpressionField(t))
+					if (!item.FilterCondition.IsValidForTimeLine(t))
 					{
 						this.listBox.SelectedIndex = i;
 						MessageBox.Show("The filter expression has a Record Field or a Day Field" +
@@ -397,7 +397,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
 			elements.CopyTo(objs);
 			foreach(TimeLineStoredFilter obj in objs) 
 			{
-				obj.SetCollectionInternal(null);
+				obj.Owner = null;
 			}
 			col.AddRange(objs);
 
@@ -406,7 +406,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             // in the list.
             if (selectedCondition != null && col.TimeLine.FilterCondition == null)
             {
-                if (selectedCondition.GetCollection() == col)
+                if (selectedCondition.Owner == col)
                     col.TimeLine.FilterCondition = selectedCondition;
             }
 
@@ -429,7 +429,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             elements.CopyTo(objs);
             foreach (TimeLineField obj in objs)
             {
-                obj.Collection = null;
+                obj.collection = null;
             }
             col.AddRange(objs);
             ((System.ComponentModel.ISupportInitialize)(col.TimeLine)).EndInit();
@@ -450,7 +450,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             elements.CopyTo(objs);
             foreach (WorkingHourException obj in objs)
             {
-                obj.Collection = null;
+                obj.collection = null;
             }
             col.AddRange(objs);
 
@@ -466,7 +466,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             elements.CopyTo(objs);
             foreach (TimeLineHourRange obj in objs)
             {
-                obj.Collection = null;
+                obj.owner = null;
             }
             col.AddRange(objs);
 
@@ -708,7 +708,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         private void DoNewWorkingDayException()
         {
             WorkingHourException ex = new WorkingHourException();
-            ex.Collection = (WorkingHourExceptionCollection)collection;
+            ex.collection = (WorkingHourExceptionCollection)collection;
             ex.Key = GetNextKey(typeof(WorkingHourException), "Exception", 1);
             AddItem(ex);
         }
@@ -724,7 +724,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         private void DoNewFields()
         {
             TimeLineField field = new TimeLineField();
-            field.Collection = (TimeLineFieldCollection)collection;
+            field.collection = (TimeLineFieldCollection)collection;
 
             field.Key = GetNextKey(typeof(TimeLineField), "Field", 1);
             AddItem(field);
@@ -743,7 +743,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         {
             TimeLineStoredFilter sf = new TimeLineStoredFilter();
             sf.Key = GetNextKey(typeof(TimeLineStoredFilter), "StoredFilter", 1);
-            sf.SetCollectionInternal((TimeLineStoredFilterCollection)collection);
+            sf.Owner = (TimeLineStoredFilterCollection)collection;
             AddItem(sf);
         }
         /// <summary>
@@ -778,7 +778,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         private void DoNewFormatConditions()
         {
             TimeLineFormatCondition item = new TimeLineFormatCondition();
-            item.SetCollectionInternal((TimeLineFormatConditionCollection)collection);
+            item.SetOwner((TimeLineFormatConditionCollection)collection);
             item.Key = GetNextKey(typeof(TimeLineFormatCondition), "FormatCondition", 1);
             AddItem(item);
         }
@@ -786,7 +786,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
         private void DoNewGroups()
         {
             TimeLineGroup item = new TimeLineGroup();
-            item.Collection = (TimeLineGroupCollection)collection;
+            item.groupCollection = (TimeLineGroupCollection)collection;
             AddItem(item);
         }
 
