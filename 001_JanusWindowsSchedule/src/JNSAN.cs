@@ -128,13 +128,21 @@ namespace Janus.Windows.Schedule
 			internal static extern bool GetWindowRect(IntPtr hWnd, ref WINDOWRECT rect);
 		}
 
+		// Set once a native library turned out to be missing (Mono on Linux): later calls to the
+		// theme functions return their failure values at once instead of throwing again.
+		private static bool themeMissing;
+
 		private static bool Missing(Exception e)
 		{
-			return e is DllNotFoundException || e is EntryPointNotFoundException;
+			bool missing = e is DllNotFoundException || e is EntryPointNotFoundException;
+			if (missing)
+				themeMissing = true;
+			return missing;
 		}
 
 		internal static IntPtr OpenThemeData(IntPtr hwnd, string classList)
 		{
+			if (themeMissing) return IntPtr.Zero;
 			try { return Native.OpenThemeData(hwnd, classList); }
 			catch (Exception e) { if (Missing(e)) return IntPtr.Zero; throw; }
 		}
@@ -166,12 +174,14 @@ namespace Janus.Windows.Schedule
 
 		internal static int GetThemeAppProperties()
 		{
+			if (themeMissing) return 0;
 			try { return Native.GetThemeAppProperties(); }
 			catch (Exception e) { if (Missing(e)) return 0; throw; }
 		}
 
 		internal static bool IsAppThemed()
 		{
+			if (themeMissing) return false;
 			try { return Native.IsAppThemed(); }
 			catch (Exception e) { if (Missing(e)) return false; throw; }
 		}

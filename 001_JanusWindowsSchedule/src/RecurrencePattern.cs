@@ -402,10 +402,18 @@ namespace Janus.Windows.Schedule
 			{
 				if(startTime != value)
 				{
-					// Outside BeginEdit the start may not pass the end; inside it the check is
-					// skipped and EndEdit settles the times.
-					if(!isBeginEdit && endTime < value)
-						throw new System.ArgumentException(TimeException);
+					// With a duration already set (TalneVio sets Duration, then StartTime) the end
+					// follows the start. Otherwise, outside BeginEdit the start may not pass the
+					// end; inside it the check is skipped and EndEdit settles the times.
+					if(!isBeginEdit && duration > TimeSpan.Zero)
+						endTime = value.Add(duration);
+					else if(!isBeginEdit && endTime < value)
+					{
+						// An end never set (zero) moves with the start.
+						if(endTime != TimeSpan.Zero)
+							throw new System.ArgumentException(TimeException);
+						endTime = value;
+					}
 					startTime = value;
 					// With an end at or before the start the stored duration keeps its old value,
 					// which EndEdit uses to rebuild the end.

@@ -791,6 +791,19 @@ namespace Janus.Windows.Schedule
 		/// <param name="e">A PaintEventArgs that contains the event data.</param>
 		protected override void OnPaint(PaintEventArgs e)
 		{
+			this.painting = true;
+			try
+			{
+				this.PaintSchedule(e);
+			}
+			finally
+			{
+				this.painting = false;
+			}
+		}
+
+		private void PaintSchedule(PaintEventArgs e)
+		{
             Graphics g = e.Graphics;
 
 			if (!Created)

@@ -180,7 +180,6 @@ namespace Janus.Windows.Schedule
 			this.fullLayoutPending = false;
 			this.UpdateLayout(g);
 			this.viewDirty = false;
-			this.Invalidate();
 		}
 
 		private void DrawDayView(Graphics g) { this.UpdateLayout(g); this.viewDirty = false; }
@@ -229,19 +228,28 @@ namespace Janus.Windows.Schedule
 		#endregion
 
 		#region painting
+		// Layout runs inside OnPaint (a pending layout is done on the next paint). The layout code
+		// invalidates as it goes; during a paint that would queue another paint at once and, under
+		// Application.DoEvents, never end. While painting, those invalidations are dropped: the
+		// paint in progress draws the new layout anyway.
+		private bool painting;
+		internal new void Invalidate() { if (!this.painting) base.Invalidate(); }
+		internal new void Invalidate(bool invalidateChildren) { if (!this.painting) base.Invalidate(invalidateChildren); }
+		internal new void Invalidate(Rectangle rc) { if (!this.painting) base.Invalidate(rc); }
+		internal new void Invalidate(Region region) { if (!this.painting) base.Invalidate(region); }
 		private void PaintDayView(Graphics g, Rectangle clip) { this.DrawGridDay(g, clip); }
 		private void PaintWeekLabels(Graphics g, Rectangle clip) { this.DrawGridWeek(g, clip); }
 		private void DrawMonthTimeControl(Graphics g, Rectangle clip) { this.DrawGridMonth(g, clip); }
 		private void PaintDayLabels() { }
 		private void PaintMonthLabels(Graphics g) { }
 		private void PaintTimeNavigator(Graphics g, Rectangle clip) { }
-		private void RefreshHeaderLayout(Graphics g, int areaBottom) { if (this.headerControl != null) this.headerControl.Invalidate(); }
+		private void RefreshHeaderLayout(Graphics g, int areaBottom) { }
 		private void DrawReminderBeeper() { }
 		private void DrawLines() { }
 		private void DrawAllAppointmentsCount(int count) { }
 		private void DrawArrows(DateTime date, int direction, Rectangle bounds, HiddenAppointmentMode mode) { }
 		private void DrawAppointment(AppointmentRenderer element, int leftLimit, bool headerDay, bool continued, int totalHeaderWidth) { }
-		private void DrawDayHeaderArea(Graphics g) { if (this.headerControl != null) this.headerControl.Invalidate(); }
+		private void DrawDayHeaderArea(Graphics g) { }
 		private void DrawMonthResizeBars(Graphics g, bool hot) { }
 		private void DrawDayHeaderItemMonth(Graphics g, Rectangle bounds, object area, DateTime date, StringFormat format)
 		{

@@ -1,0 +1,235 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using Janus.Windows.Schedule;
+using Xunit;
+
+namespace Janus.Windows.Schedule.Tests
+{
+    // Recurrence patterns, appointments in the Schedule's days and layouts, through the public API.
+    public class RecurrenceTests
+    {
+        static DateTime[] Dates(ScheduleAppointment[] occurrences)
+        {
+            return occurrences.Select(a => a.StartTime).OrderBy(d => d).ToArray();
+        }
+
+        static RecurrencePattern Pattern(RecurrenceType type, DateTime start, TimeSpan startTime, TimeSpan duration)
+        {
+            // As TalneVio does: the master appointment gets a new pattern, which is then filled in.
+            ScheduleAppointment master = new ScheduleAppointment(start.Add(startTime), start.Add(startTime).Add(duration), "Master");
+            master.RecurrencePattern = new RecurrencePattern();
+            RecurrencePattern p = master.RecurrencePattern;
+            p.RecurrenceType = type;
+            p.PatternStartDate = start;
+            p.StartTime = startTime;
+            p.Duration = duration;
+            return p;
+        }
+
+        [Fact]
+        public void DailyEveryTwoDaysEndsAfterFiveOccurrences()
+        {
+            RecurrencePattern p = Pattern(RecurrenceType.Daily, new DateTime(2024, 3, 1), TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            p.DailyRecurrenceMode = DailyRecurrenceMode.Interval;
+            p.Interval = 2;
+            p.RecurrenceEndMode = RecurrenceEndMode.Occurrences;
+            p.Occurrences = 5;
+            DateTime[] got = Dates(p.GetOccurrences(new DateRange(new DateTime(2024, 2, 1), new DateTime(2024, 4, 1))));
+            DateTime[] want = { new DateTime(2024, 3, 1, 9, 0, 0), new DateTime(2024, 3, 3, 9, 0, 0), new DateTime(2024, 3, 5, 9, 0, 0),
+                                new DateTime(2024, 3, 7, 9, 0, 0), new DateTime(2024, 3, 9, 9, 0, 0) };
+            Assert.Equal(want, got);
+        }
+
+        [Fact]
+        public void WeeklyMondayAndWednesdayUntilEndDate()
+        {
+            // 2024-03-04 is a Monday.
+            RecurrencePattern p = Pattern(RecurrenceType.Weekly, new DateTime(2024, 3, 4), TimeSpan.FromHours(10), TimeSpan.FromMinutes(30));
+            p.DayOfWeek = ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Wednesday;
+            p.Interval = 1;
+            p.RecurrenceEndMode = RecurrenceEndMode.PatternEndDate;
+            p.PatternEndDate = new DateTime(2024, 3, 17);
+            DateTime[] got = Dates(p.GetOccurrences(new DateRange(new DateTime(2024, 3, 1), new DateTime(2024, 4, 1))));
+            DateTime[] want = { new DateTime(2024, 3, 4, 10, 0, 0), new DateTime(2024, 3, 6, 10, 0, 0),
+                                new DateTime(2024, 3, 11, 10, 0, 0), new DateTime(2024, 3, 13, 10, 0, 0) };
+            Assert.Equal(want, got);
+        }
+
+        [Fact]
+        public void MonthlyOnTheFifteenth()
+        {
+            RecurrencePattern p = Pattern(RecurrenceType.Monthly, new DateTime(2024, 1, 1), TimeSpan.FromHours(8), TimeSpan.FromHours(2));
+            p.DayOfMonth = 15;
+            p.Interval = 1;
+            p.RecurrenceEndMode = RecurrenceEndMode.NoEndDate;
+            DateTime[] got = Dates(p.GetOccurrences(new DateRange(new DateTime(2024, 1, 1), new DateTime(2024, 5, 1))));
+            DateTime[] want = { new DateTime(2024, 1, 15, 8, 0, 0), new DateTime(2024, 2, 15, 8, 0, 0),
+                                new DateTime(2024, 3, 15, 8, 0, 0), new DateTime(2024, 4, 15, 8, 0, 0) };
+            Assert.Equal(want, got);
+        }
+
+        [Fact]
+        public void YearlyOnTheTenthOfMarch()
+        {
+            RecurrencePattern p = Pattern(RecurrenceType.Yearly, new DateTime(2020, 1, 1), TimeSpan.FromHours(12), TimeSpan.FromHours(1));
+            p.DayOfMonth = 10;
+            p.MonthOfYear = 3;
+            p.RecurrenceEndMode = RecurrenceEndMode.NoEndDate;
+            DateTime[] got = Dates(p.GetOccurrences(new DateRange(new DateTime(2020, 1, 1), new DateTime(2024, 1, 1))));
+            DateTime[] want = { new DateTime(2020, 3, 10, 12, 0, 0), new DateTime(2021, 3, 10, 12, 0, 0),
+                                new DateTime(2022, 3, 10, 12, 0, 0), new DateTime(2023, 3, 10, 12, 0, 0) };
+            Assert.Equal(want, got);
+        }
+
+        [Fact]
+        public void OccurrencesHaveThePatternsDuration()
+        {
+            RecurrencePattern p = Pattern(RecurrenceType.Daily, new DateTime(2024, 3, 1), TimeSpan.FromHours(9), TimeSpan.FromMinutes(45));
+            p.DailyRecurrenceMode = DailyRecurrenceMode.Interval;
+            p.Interval = 1;
+            p.RecurrenceEndMode = RecurrenceEndMode.Occurrences;
+            p.Occurrences = 3;
+            foreach (ScheduleAppointment a in p.GetOccurrences(new DateRange(new DateTime(2024, 3, 1), new DateTime(2024, 3, 10))))
+                Assert.Equal(a.StartTime.AddMinutes(45), a.EndTime);
+        }
+    }
+
+    public class ScheduleTests : IDisposable
+    {
+        readonly Form form = new Form();
+        readonly Schedule schedule = new Schedule();
+
+        public ScheduleTests()
+        {
+            form.ClientSize = new System.Drawing.Size(640, 480);
+            schedule.Dock = DockStyle.Fill;
+            form.Controls.Add(schedule);
+            form.Show();
+            Application.DoEvents();
+        }
+
+        public void Dispose()
+        {
+            form.Dispose();
+        }
+
+        static DateTime Day(int d) { return new DateTime(2024, 3, d); }
+
+        DateTime[] StartsOn(DateTime day)
+        {
+            // The collection's own day lookup (what the views ask for a day's appointments).
+            var lookup = typeof(ScheduleAppointmentCollection).GetMethod("GetAppointments",
+                System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null,
+                new[] { typeof(DateRange) }, null);
+            var found = (System.Collections.ArrayList)lookup.Invoke(schedule.Appointments, new object[] { new DateRange(day, day.AddDays(1)) });
+            return found.Cast<ScheduleAppointment>().Select(a => a.StartTime).OrderBy(d => d).ToArray();
+        }
+
+        [Fact]
+        public void AddedAppointmentsShowInTheirDays()
+        {
+            schedule.Appointments.Add(new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A"));
+            schedule.Appointments.Add(new ScheduleAppointment(Day(5).AddHours(11), Day(5).AddHours(12), "B"));
+            Assert.Equal(new[] { Day(4).AddHours(9) }, StartsOn(Day(4)));
+            Assert.Equal(new[] { Day(5).AddHours(11) }, StartsOn(Day(5)));
+            Assert.Empty(StartsOn(Day(6)));
+        }
+
+        [Fact]
+        public void MovedAppointmentShowsInTheNewDay()
+        {
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            schedule.Appointments.Add(a);
+            a.Move(Day(7).AddHours(14), Day(7).AddHours(15));
+            Assert.Empty(StartsOn(Day(4)));
+            Assert.Equal(new[] { Day(7).AddHours(14) }, StartsOn(Day(7)));
+            Assert.Equal(TimeSpan.FromHours(1), a.Duration);
+        }
+
+        [Fact]
+        public void StartAndEndTimeCanBeSet()
+        {
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            schedule.Appointments.Add(a);
+            a.EndTime = Day(4).AddHours(12);
+            a.StartTime = Day(4).AddHours(8);
+            Assert.Equal(TimeSpan.FromHours(4), a.Duration);
+            Assert.Equal(new[] { Day(4).AddHours(8) }, StartsOn(Day(4)));
+        }
+
+        [Fact]
+        public void RemovedAppointmentNoLongerShows()
+        {
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            ScheduleAppointment b = new ScheduleAppointment(Day(4).AddHours(13), Day(4).AddHours(14), "B");
+            schedule.Appointments.Add(a);
+            schedule.Appointments.Add(b);
+            schedule.Appointments.Remove(a);
+            Assert.Equal(new[] { Day(4).AddHours(13) }, StartsOn(Day(4)));
+            Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
+        }
+
+        [Fact]
+        public void ViewsSwitchAndPaintWithAppointments()
+        {
+            schedule.Date = Day(4);
+            schedule.Appointments.Add(new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A"));
+            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WeekView, ScheduleView.MonthView })
+            {
+                schedule.View = v;
+                using (var bmp = new System.Drawing.Bitmap(640, 480))
+                    schedule.DrawToBitmap(bmp, new System.Drawing.Rectangle(0, 0, 640, 480));
+                Application.DoEvents();
+                Assert.Equal(v, schedule.View);
+            }
+        }
+
+        [Fact]
+        public void DeletedOccurrenceBecomesAnException()
+        {
+            ScheduleAppointment master = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "Daily");
+            RecurrencePattern p = new RecurrencePattern();
+            p.RecurrenceType = RecurrenceType.Daily;
+            p.DailyRecurrenceMode = DailyRecurrenceMode.Interval;
+            p.Interval = 1;
+            p.PatternStartDate = Day(4);
+            p.StartTime = TimeSpan.FromHours(9);
+            p.Duration = TimeSpan.FromHours(1);
+            p.RecurrenceEndMode = RecurrenceEndMode.Occurrences;
+            p.Occurrences = 4;
+            master.RecurrencePattern = p;
+            schedule.Appointments.Add(master);
+
+            ScheduleAppointment[] before = p.GetOccurrences(new DateRange(Day(1), Day(20)));
+            Assert.Equal(4, before.Length);
+            ScheduleAppointment second = before.First(o => o.StartTime.Date == Day(5));
+            second.Delete();
+
+            Assert.Contains(p.Exceptions.Cast<RecurrenceException>(), e => e.OriginalDate.Date == Day(5) && e.Deleted);
+            DateTime[] after = p.GetOccurrences(new DateRange(Day(1), Day(20))).Select(o => o.StartTime.Date).OrderBy(d => d).ToArray();
+            Assert.Equal(new[] { Day(4), Day(6), Day(7) }, after);
+        }
+
+        [Fact]
+        public void LayoutSavesAndLoads()
+        {
+            schedule.View = ScheduleView.WeekView;
+            schedule.BackColor = System.Drawing.Color.LightYellow;
+            MemoryStream ms = new MemoryStream();
+            schedule.SaveLayoutFile(ms);
+            Assert.True(ms.Length > 0);
+
+            using (Form f2 = new Form())
+            {
+                Schedule other = new Schedule();
+                f2.Controls.Add(other);
+                f2.Show();
+                ms.Position = 0;
+                other.LoadLayoutFile(ms);
+                Assert.Equal(System.Drawing.Color.LightYellow.ToArgb(), other.BackColor.ToArgb());
+            }
+        }
+    }
+}
