@@ -745,7 +745,7 @@ namespace Janus.Windows.CalendarCombo
 				if(RightToLeft==RightToLeft.Yes)
                     format.FormatFlags |= StringFormatFlags.DirectionRightToLeft;
 
-                g.DrawString(text, this.HeaderFont, this.GetGlobalControlStyle().TextBrush(), r, format);
+                g.DrawString(text, this.HeaderFont, this.GetGlobalControlStyle().ControlTextBrush, r, format);
             }
         }
 
@@ -773,7 +773,7 @@ namespace Janus.Windows.CalendarCombo
 				graphics.FillRectangle (this.transparentBrush,ClientRectangle);
 
 				CalendarBackgroundStyle bSAux = CalendarBackgroundStyle.CreateEffective(monthBackgroundStyle);
-				CalendarFormatStyle hSAux = CalendarFormatStyle.GetGlobalCalendarFormatStyle(headerFormatStyle);
+				CalendarFormatStyle hSAux = CalendarFormatStyle.CreateWithResolvedBlend(headerFormatStyle);
 				graphics.FillRectangle (bSAux.BackgroundBrush (ClientRectangle, 255), e.ClipRectangle);
 
 				// A grid of zero rows or columns draws only the background.
@@ -1052,15 +1052,15 @@ namespace Janus.Windows.CalendarCombo
 
 			if (selected)
 			{
-                rFont = selectedMonthFS.UIFont(this.Font);
+                rFont = selectedMonthFS.GetFont(this.Font);
             }
 			else if(day.GetDeactivated())
 			{
-				rFont = trailingMonthFS.UIFont(this.Font);
+				rFont = trailingMonthFS.GetFont(this.Font);
 			}
 			else
 			{
-                rFont = globalMonthFS.UIFont(this.Font);
+                rFont = globalMonthFS.GetFont(this.Font);
 			}
 
 			return rFont;
@@ -1078,15 +1078,15 @@ namespace Janus.Windows.CalendarCombo
 
 			if (selected)
 			{
-				rBrush = selectedMonthFS.ForeBrush (ForeColor);
+				rBrush = selectedMonthFS.GetForeBrush (ForeColor);
 			}
 			else if(day.GetDeactivated())
 			{
-				rBrush = trailingMonthFS.ForeBrush (ForeColor);
+				rBrush = trailingMonthFS.GetForeBrush (ForeColor);
 			}
 			else
 			{
-				rBrush = globalMonthFS.ForeBrush (ForeColor);
+				rBrush = globalMonthFS.GetForeBrush (ForeColor);
 			}
 
             return rBrush;
@@ -1107,15 +1107,15 @@ namespace Janus.Windows.CalendarCombo
 			format.FormatFlags = StringFormatFlags.NoWrap;
 
 			// Convert from local CalendarFormatStyle to global CalendarFormatStyle
-            CalendarFormatStyle globalMonthFS = CalendarFormatStyle.GetGlobalCalendarFormatStyle(monthFormatStyle);
-            CalendarFormatStyle selectedMonthFS = globalMonthFS.GetMergedCalendarFormatStyle(selectedFormatStyle);
-            CalendarFormatStyle trailingMonthFS = globalMonthFS.GetMergedCalendarFormatStyle(trailingFormatStyle);
-            CalendarFormatStyle headerFS = globalMonthFS.GetMergedCalendarFormatStyle(dayHeadersFormatStyle);
+            CalendarFormatStyle globalMonthFS = CalendarFormatStyle.CreateWithResolvedBlend(monthFormatStyle);
+            CalendarFormatStyle selectedMonthFS = globalMonthFS.Merge(selectedFormatStyle);
+            CalendarFormatStyle trailingMonthFS = globalMonthFS.Merge(trailingFormatStyle);
+            CalendarFormatStyle headerFS = globalMonthFS.Merge(dayHeadersFormatStyle);
 
             this.customPen = new System.Drawing.Pen(System.Windows.Forms.ControlPaint.Dark(this.headerFormatStyle.BackColor, 0f));
 			System.Globalization.DateTimeFormatInfo di = System.Windows.Forms.Application.CurrentCulture.DateTimeFormat;
-            this.customBrush = headerFS.ForeBrush(this.ForeColor);
-            System.Drawing.Font customFont = headerFS.UIFont(this.Font);
+            this.customBrush = headerFS.GetForeBrush(this.ForeColor);
+            System.Drawing.Font customFont = headerFS.GetFont(this.Font);
             int headersBottom = 0;
             int headersTop = 0;
 
@@ -1429,7 +1429,7 @@ namespace Janus.Windows.CalendarCombo
             CalendarFormatStyle monthFS)
         {
             this.DrawText(g,
-                                            day.GetLabel(), monthFS.UIFont(this.HeaderFont), monthFS.ForeBrush(this.ForeColor),
+                                            day.GetLabel(), monthFS.GetFont(this.HeaderFont), monthFS.GetForeBrush(this.ForeColor),
                                             (RectangleF)rectangle,
                                             StringAlignment.Center, StringAlignment.Center,
                                             false);

@@ -3116,8 +3116,8 @@ namespace Janus.Windows.CalendarCombo
 				if(visualStyle!=value)
 				{
 					visualStyle=value;
-					controlStyle.SetVisualStyle(value);
-					buttonsStyle.SetVisualStyle(value);
+					controlStyle.VisualStyle = value;
+					buttonsStyle.VisualStyle = value;
 					InvalidateLayout();
 					DropDownCalendar.VisualStyle = value;
 					Invalidate();

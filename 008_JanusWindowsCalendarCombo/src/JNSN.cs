@@ -112,7 +112,7 @@ namespace Janus.Windows.CalendarCombo
 					// A highlighted button takes the style's highlight pen for its border;
 					// otherwise the caller's pen is used.
 					if (dontRedraw || paintRight)
-						PaintHelper.DrawFlatBorder(g, style.HighLight, r);
+						PaintHelper.DrawFlatBorder(g, style.HoverBorderPen, r);
 					else
 						PaintHelper.DrawFlatBorder(g, borders, r);
 				}

@@ -7,17 +7,6 @@ namespace Janus.Windows.CalendarCombo
 
 	public partial class CalendarFormatStyle
 	{
-		/// <summary>The style with its blends resolved, to paint with (disposed after).</summary>
-		internal static CalendarFormatStyle GetGlobalCalendarFormatStyle(CalendarFormatStyle style)
-		{
-			return CreateWithResolvedBlend(style);
-		}
-
-		internal CalendarFormatStyle GetMergedCalendarFormatStyle(CalendarFormatStyle style)
-		{
-			return Merge(style);
-		}
-
 		internal void PopulateVisualStylesProperties(VisualStyle visualStyle)
 		{
 			ApplyVisualStyle(visualStyle);
@@ -43,16 +32,6 @@ namespace Janus.Windows.CalendarCombo
 		internal Brush BackgroundBrush(bool trailing)
 		{
 			return GetBackgroundBrush(Rectangle.Empty);
-		}
-
-		internal Brush ForeBrush(Color color)
-		{
-			return GetForeBrush(color);
-		}
-
-		internal Font UIFont(Font font)
-		{
-			return GetFont(font);
 		}
 
 		internal void Dispose()
@@ -84,21 +63,6 @@ namespace Janus.Windows.CalendarCombo
 		internal void Draw(Graphics graphics, Rectangle bounds, int direction, bool pressed, bool hot, bool enabled)
 		{
 			DrawArrow(graphics, bounds, direction, pressed, hot, enabled);
-		}
-
-		internal Pen HighLight
-		{
-			get { return HoverBorderPen; }
-		}
-
-		internal Brush TextBrush()
-		{
-			return ControlTextBrush;
-		}
-
-		internal void SetVisualStyle(VisualStyle visualStyle)
-		{
-			VisualStyle = visualStyle;
 		}
 
 		/// <summary>Drops the pens and brushes made from the old system colors.</summary>
