@@ -874,7 +874,7 @@ Public Class AppointmentsForm
                                                "Value", "tblAddressBook.ABookFileAs", _
                                                "Display", "", "", _
                                                "tblAddressBook.ABookFileAs")
-            frmChoose.OpenChooseFormWithSearch(dt, Me.RelatedContactsTable, "Value", , "Choose Contact")
+            frmChoose.OpenChooseFormWithSearch(dt, Me.RelatedContactsTable, "Value", 0, "Choose Contact", False)
             ' The form is marked as changed whether or not the chooser changed anything.
             mHasChanged = True
         Catch ex As Exception
@@ -899,7 +899,7 @@ Public Class AppointmentsForm
                                                  "", _
                                                  "P.PropertyFileAsName", _
                                                  "P.PropertyFileAsName")
-            frmChoose.OpenChooseFormWithSearch(dt, Me.RelatedPropertiesTable, "Value", , "Choose Property")
+            frmChoose.OpenChooseFormWithSearch(dt, Me.RelatedPropertiesTable, "Value", 0, "Choose Property", False)
             mHasChanged = True
         Catch ex As Exception
             HandleError(ex, "")
@@ -1036,7 +1036,7 @@ Public Class AppointmentsForm
             ' The chooser works on a copy, and the copy then replaces the stored users table.
             dt1 = RelatedUsersDataTable.Copy()
             Dim chooseForm As New frmChoose
-            frmChoose.OpenChooseFormWithSearch(dt, dt1, "UserName", , "Users")
+            frmChoose.OpenChooseFormWithSearch(dt, dt1, "UserName", 0, "Users", False)
             RelatedUsersDataTable = dt1
         Catch ex As Exception
             HandleError(ex, "")
