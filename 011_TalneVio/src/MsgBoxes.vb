@@ -142,7 +142,7 @@ Public Class MsgBoxes
         Dim tablename As String
         If (type = Enums.eTables.eContactTable) Then
             tablename = "contact"
-        ElseIf (type = Enums.eTables.ePropertyTable]) Then
+        ElseIf (type = Enums.eTables.ePropertyTable) Then
             tablename = "property"
         ElseIf (type = Enums.eTables.eDealTable) Then
             tablename = "transaction"
