@@ -27,12 +27,12 @@ namespace Janus.Windows.Schedule
         }
 
         /// <summary>
-        /// Removes the appointment only when its pattern is null, so a recurring master is never
-        /// taken out here.
+        /// Removes the appointment when the collection holds it (a removed recurring master);
+        /// any other appointment is ignored, as Add ignores it.
         /// </summary>
         internal void Remove(ScheduleAppointment appointment)
         {
-            if (appointment.RecurrencePattern == null)
+            if (this.List.Contains(appointment))
                 this.List.Remove(appointment);
         }
 

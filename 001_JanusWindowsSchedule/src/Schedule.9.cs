@@ -91,9 +91,18 @@ namespace Janus.Windows.Schedule
 			PropertyValue pv = new PropertyValue("ScheduleLayout", this);
 
 			pv.LayoutType = "ScheduleLayoutCollection ScheduleLayoutCollection Schedule Schedule";
-			JanusLayoutWriter writer = new JanusLayoutWriter(pv, true);
-
-			writer.FillStream(stream);
+			// The Schedule writes its layout (not its appointments) while savingLayout is set.
+			bool wasSaving = this.savingLayout;
+			this.savingLayout = true;
+			try
+			{
+				JanusLayoutWriter writer = new JanusLayoutWriter(pv, true);
+				writer.FillStream(stream);
+			}
+			finally
+			{
+				this.savingLayout = wasSaving;
+			}
 		}
 		/// <summary>
 		/// Gets the current selected appointment in the Schedule.

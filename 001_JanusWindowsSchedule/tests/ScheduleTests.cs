@@ -229,6 +229,7 @@ namespace Janus.Windows.Schedule.Tests
                 ms.Position = 0;
                 other.LoadLayoutFile(ms);
                 Assert.Equal(System.Drawing.Color.LightYellow.ToArgb(), other.BackColor.ToArgb());
+                Assert.Equal(ScheduleView.WeekView, other.View);
             }
         }
     }
