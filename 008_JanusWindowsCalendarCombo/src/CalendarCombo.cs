@@ -181,7 +181,7 @@ namespace Janus.Windows.CalendarCombo
 		{
 			// Repeats only while the button is still pressed. OnMouseMove clears the pressed state
 			// when the pointer leaves the button.
-			if(pressedButton!=null && pressedButton.IsPressed() && currentElement!=null)
+			if(pressedButton!=null && pressedButton.Pressed && currentElement!=null)
 			{
 				if(pressedButton==upButton)
 				{
@@ -933,7 +933,7 @@ namespace Janus.Windows.CalendarCombo
 									painted=true;
 								}
 								else
-									painted=ThemeRenderer.DrawCheckBox(e.Graphics,checkBoxButton.Bounds,checkBoxButton.IsHot(),checkBoxButton.IsPressed(),isChecked,Enabled);
+									painted=ThemeRenderer.DrawCheckBox(e.Graphics,checkBoxButton.Bounds,checkBoxButton.Selected,checkBoxButton.Pressed,isChecked,Enabled);
 							}
 							if(!painted)
 							{
@@ -956,13 +956,13 @@ namespace Janus.Windows.CalendarCombo
 									{
 										e.Graphics.FillRectangle(System.Drawing.SystemBrushes.Control,dropDownButton.Bounds);
 									}
-									GetOfficeColors().DrawButton(e.Graphics,dropDownButton.Bounds,dropDownButton.Bounds,hover || dropDownButton.IsHot(),dropped || (dropDownButton.IsPressed() || DroppedDown),IsDropDownEnabled(),true,forecolorHover,borderWidth>0);
+									GetOfficeColors().DrawButton(e.Graphics,dropDownButton.Bounds,dropDownButton.Bounds,hover || dropDownButton.Selected,dropped || (dropDownButton.Pressed || DroppedDown),IsDropDownEnabled(),true,forecolorHover,borderWidth>0);
 									DrawArrow(e.Graphics,dropDownButton.Bounds,1);
 									painted=true;
 								}
 								else
 								{
-									painted=ThemeRenderer.DrawDropDownButton(e.Graphics,dropDownButton.Bounds,hover || dropDownButton.IsHot(),dropped || dropDownButton.IsPressed(),IsDropDownEnabled());
+									painted=ThemeRenderer.DrawDropDownButton(e.Graphics,dropDownButton.Bounds,hover || dropDownButton.Selected,dropped || dropDownButton.Pressed,IsDropDownEnabled());
 								}
 							}
 							if(!painted)
@@ -984,13 +984,13 @@ namespace Janus.Windows.CalendarCombo
 									// height of both buttons, with each call highlighting only its
 									// own button.
 									jNewRect.Height=downButton.Bounds.Bottom-upButton.Bounds.Top;
-									GetOfficeColors().DrawButton(e.Graphics,jNewRect,upButton.Bounds,hover || upButton.IsHot(),upButton.IsPressed(),Enabled,true,forecolorHover,borderWidth>0);
+									GetOfficeColors().DrawButton(e.Graphics,jNewRect,upButton.Bounds,hover || upButton.Selected,upButton.Pressed,Enabled,true,forecolorHover,borderWidth>0);
 									DrawArrow(e.Graphics,upButton.Bounds,-1);
 									painted=true;
 								}
 								else
 								{
-									painted=ThemeRenderer.DrawUpButton(e.Graphics,upButton.Bounds,hover || upButton.IsHot(),upButton.IsPressed(),Enabled);
+									painted=ThemeRenderer.DrawUpButton(e.Graphics,upButton.Bounds,hover || upButton.Selected,upButton.Pressed,Enabled);
 								}
 							}
 							if(!painted)
@@ -1006,13 +1006,13 @@ namespace Janus.Windows.CalendarCombo
 								{
 									Rectangle jNewRect=upButton.Bounds;
 									jNewRect.Height=downButton.Bounds.Bottom-upButton.Bounds.Top;
-									GetOfficeColors().DrawButton(e.Graphics,jNewRect,downButton.Bounds,hover || downButton.IsHot(),downButton.IsPressed(),Enabled,true,forecolorHover,borderWidth>0);
+									GetOfficeColors().DrawButton(e.Graphics,jNewRect,downButton.Bounds,hover || downButton.Selected,downButton.Pressed,Enabled,true,forecolorHover,borderWidth>0);
 									DrawArrow(e.Graphics,downButton.Bounds,1);
 									painted=true;
 								}
 								else
 								{
-									painted=ThemeRenderer.DrawDownButton(e.Graphics,downButton.Bounds,hover || downButton.IsHot(),downButton.IsPressed(),Enabled);
+									painted=ThemeRenderer.DrawDownButton(e.Graphics,downButton.Bounds,hover || downButton.Selected,downButton.Pressed,Enabled);
 								}
 							}
 							if(!painted)
@@ -1070,9 +1070,9 @@ namespace Janus.Windows.CalendarCombo
 				if(officeColors!=null)
 				{
 					jColor=SystemColors.Highlight;
-					if(checkBoxButton.IsHot())
+					if(checkBoxButton.Selected)
 					{
-						if(checkBoxButton.IsPressed())
+						if(checkBoxButton.Pressed)
 						{
 							cColor=new LinearGradientBrush(cRect,officeColors.HotPressedBegin,officeColors.HotPressedEnd,LinearGradientMode.Vertical);
 						}
@@ -1091,9 +1091,9 @@ namespace Janus.Windows.CalendarCombo
 					}
 					cPen=new Pen(officeColors.BorderColor);
 				}
-				else if(checkBoxButton.IsHot())
+				else if(checkBoxButton.Selected)
 				{
-					if(checkBoxButton.IsPressed())
+					if(checkBoxButton.Pressed)
 					{
 						cColor=new SolidBrush(buttonsStyle.PressedFormatStyle.BackColor);
 					}
@@ -1826,12 +1826,12 @@ namespace Janus.Windows.CalendarCombo
 			{
 				if(pressedButton!=null)
 				{
-					pressedButton.SetPressed(false);
+					pressedButton.Pressed = false;
 				}
 				pressedButton=a;
 				if(pressedButton!=null)
 				{
-					pressedButton.SetPressed(true);
+					pressedButton.Pressed = true;
 				}
 				OnButtonPressed();
 			}
@@ -1951,7 +1951,7 @@ namespace Janus.Windows.CalendarCombo
 				if(pressedButton!=null)
 				{
 					// The pressed look follows the pointer while the mouse button is held down.
-					pressedButton.SetPressed(pressedButton.Contains(e.X,e.Y));
+					pressedButton.Pressed = pressedButton.Contains(e.X,e.Y);
 				}
 				if(e.Button==MouseButtons.None)
 				{
@@ -1986,12 +1986,12 @@ namespace Janus.Windows.CalendarCombo
 			{
 				if(hotButton!=null)
 				{
-					hotButton.SetHot(false);
+					hotButton.Selected = false;
 				}
 				hotButton=a;
 				if(hotButton!=null)
 				{
-					hotButton.SetHot(true);
+					hotButton.Selected = true;
 				}
 			}
 		}
@@ -2883,7 +2883,7 @@ namespace Janus.Windows.CalendarCombo
 					droppedDown=value;
 					if(dropDownButton!=null)
 					{
-						dropDownButton.SetPressed(value);
+						dropDownButton.Pressed = value;
 					}
 					if(value)
 					{
@@ -2908,7 +2908,7 @@ namespace Janus.Windows.CalendarCombo
 				droppedDown=false;
 				if(dropDownButton!=null)
 				{
-					dropDownButton.SetPressed(false);
+					dropDownButton.Pressed = false;
 				}
 			}
 			SetPressedButton(null);

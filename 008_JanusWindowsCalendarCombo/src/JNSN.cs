@@ -150,31 +150,11 @@ namespace Janus.Windows.CalendarCombo
 			g.DrawString(sName, fName, style.ControlTextBrush, rect, sf);
 		}
 
-		// The members CalendarCombo calls: the button's area and its pressed and hot (selected) state.
+		// The members CalendarCombo calls: the button's area.
 		public Rectangle Bounds
 		{
 			get { return m_Rect; }
 			set { m_Rect = value; }
-		}
-
-		public bool IsPressed()
-		{
-			return m_IsPressed;
-		}
-
-		public void SetPressed(bool pressed)
-		{
-			Pressed = pressed;
-		}
-
-		public bool IsHot()
-		{
-			return m_IsSelected;
-		}
-
-		public void SetHot(bool hot)
-		{
-			Selected = hot;
 		}
 
 		public bool Contains(int x, int y)
