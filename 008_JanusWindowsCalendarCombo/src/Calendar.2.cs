@@ -97,7 +97,7 @@ namespace Janus.Windows.CalendarCombo
 			this.rows = Math.Max(rows, 1);
 			if (this.ownerShape == null)
 				return;
-			Size month = this.ownerShape.GetShapeBounds().Size;
+			Size month = this.ownerShape.Bounds.Size;
 			this.footerHeight = (this.goTodayFooter || this.goNullFooter) ? this.headerHeight + this.gap.Height : 0;
 			Size size = new Size(month.Width * this.columns + 2, month.Height * this.rows + this.footerHeight + 2);
 			if (base.Size != size)
@@ -122,7 +122,7 @@ namespace Janus.Windows.CalendarCombo
 				created = true;
 			}
 
-			Size month = this.ownerShape.GetShapeBounds().Size;
+			Size month = this.ownerShape.Bounds.Size;
 			Size header = new Size(this.shapesWidth * 2 + this.weekNumbersWidth * 7, this.headerHeight);
 			for (int row = 0; row < this.rows; row++)
 			{
@@ -137,8 +137,8 @@ namespace Janus.Windows.CalendarCombo
 				}
 			}
 
-			Rectangle first = this.headersShape[0, 0].GetShapeBounds();
-			Rectangle last = this.headersShape[0, this.columns - 1].GetShapeBounds();
+			Rectangle first = this.headersShape[0, 0].Bounds;
+			Rectangle last = this.headersShape[0, this.columns - 1].Bounds;
 			this.scrollButtonShape[0] = new Rectangle(first.Left, first.Top, 12, first.Height);
 			this.scrollButtonShape[1] = new Rectangle(last.Right - 12, last.Top, 12, last.Height);
 

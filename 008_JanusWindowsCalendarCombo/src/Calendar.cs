@@ -497,9 +497,9 @@ namespace Janus.Windows.CalendarCombo
 				
 					// The clicked header's position is kept so OnDayClick can put the month picked
 					// from the list back at that same position.
-					currentMonthIndex = clickedShape.GetMonthIndex();
+					currentMonthIndex = clickedShape.Index;
 					
-					shapeBounds= clickedShape.GetShapeBounds();
+					shapeBounds= clickedShape.Bounds;
 					// This is the same inset as HitTest with includeLabelSpace, so the month list
 					// lines up with the clickable area of the header.
 					shapeBounds.Width-=gap.Width/2;
@@ -511,7 +511,7 @@ namespace Janus.Windows.CalendarCombo
 					this.dropDownControl.BackColor = this.BackColor;
 					this.dropDownControl.ForeColor = this.ForeColor;
 					this.dropDownControl.Font = this.Font;
-					this.dropDownControl.Start(new DateTime(clickedShape.GetYear(),clickedShape.GetMonth(),1));
+					this.dropDownControl.Start(new DateTime(clickedShape.Year,clickedShape.Month,1));
 
 					this.dropDownControl.DayStyle = selectedFormatStyle;
 
@@ -540,11 +540,11 @@ namespace Janus.Windows.CalendarCombo
 				{
 					CalendarDay clickedShapePart = this.HitTestPart(e.X,e.Y,true);
 				
-					if((clickedShapePart!=null)&&(clickedShapePart.GetAvailable()))
+					if((clickedShapePart!=null)&&(clickedShapePart.IsEnabled))
 					{
 						// Days outside MinDate and MaxDate are reported as not available and
 						// cannot be selected.
-						this.SelectedDate = clickedShapePart.GetDay();
+						this.SelectedDate = clickedShapePart.Date;
 					}
 
                     this.SetUnderMouseScrollbarShape(this.HitTestGlobalButton(e.X,e.Y));						
@@ -577,8 +577,8 @@ namespace Janus.Windows.CalendarCombo
 				// Finds the cell by dividing by the size of a single month shape, so this only
 				// works when all shapes are the same size. A zero size throws, and the catch turns
 				// that into null.
-				shapeRow = y / ownerShape.GetShapeBounds().Height;
-				shapeColumn = x / ownerShape.GetShapeBounds().Width;
+				shapeRow = y / ownerShape.Bounds.Height;
+				shapeColumn = x / ownerShape.Bounds.Width;
 
 				if(shapeRow>rows-1||shapeColumn>columns-1)
 					return null;
@@ -703,14 +703,14 @@ namespace Janus.Windows.CalendarCombo
                 if (this.mouseOverShape != null)
                 {
                     this.mouseOverShape.SetMouseOverState(false);
-                    Invalidate(this.mouseOverShape.GetShapeBounds());
+                    Invalidate(this.mouseOverShape.Bounds);
                 }
 
                 this.mouseOverShape = newShape;
                 if (this.mouseOverShape != null)
                 {
                     this.mouseOverShape.SetMouseOverState(true);
-                    Invalidate(this.mouseOverShape.GetShapeBounds());
+                    Invalidate(this.mouseOverShape.Bounds);
                 }
             }
         }
@@ -722,13 +722,13 @@ namespace Janus.Windows.CalendarCombo
                 if (this.pressedButton != null)
                 {
                     this.pressedButton.SetPressedState(false);
-                    Invalidate(this.pressedButton.GetShapeBounds());
+                    Invalidate(this.pressedButton.Bounds);
                 }
                 this.pressedButton = newShape;
                 if (this.pressedButton != null)
                 {
                     this.pressedButton.SetPressedState(true);
-                    Invalidate(this.pressedButton.GetShapeBounds());
+                    Invalidate(this.pressedButton.Bounds);
                 }
             }
         }
@@ -789,10 +789,10 @@ namespace Janus.Windows.CalendarCombo
 				for(int i=0;i<rows;i++)
 				{
 					shape = headersShape [i, 0];
-					int shapeLeft = shape.GetShapeBounds().Left;
+					int shapeLeft = shape.Bounds.Left;
 					
 					shape = headersShape [i, columns - 1];
-					fill=new Rectangle(shapeLeft,shape.GetShapeBounds().Top,shape.GetShapeBounds().Right - shapeLeft,shape.GetShapeBounds().Height);
+					fill=new Rectangle(shapeLeft,shape.Bounds.Top,shape.Bounds.Right - shapeLeft,shape.Bounds.Height);
 
 					if(!showHeader)	
 					{
@@ -816,9 +816,9 @@ namespace Janus.Windows.CalendarCombo
                         fill =				// Full shape rectangle
 							new Rectangle(
 							shape.GetLabelBounds().Left,
-							shape.GetShapeBounds().Bottom,
-							shape.GetShapeBounds().Width,
-							shape.GetShapeBounds().Height);
+							shape.Bounds.Bottom,
+							shape.Bounds.Width,
+							shape.Bounds.Height);
 
                         graphics.FillRectangle (this.RenderDayShapeBackgroundBrush (shape, fill, bSAux), fill);
 						
@@ -827,7 +827,7 @@ namespace Janus.Windows.CalendarCombo
 							if(showHeader)
 							{
 								System.Drawing.Brush anotherBrush = new SolidBrush (dropDownVisualStyle.BottomLineColor);
-								columnsRect = shape.GetShapeBounds();
+								columnsRect = shape.Bounds;
 
 								if(columns>1)
 								{
@@ -844,7 +844,7 @@ namespace Janus.Windows.CalendarCombo
 							else
 							{
 								Rectangle columnsRect2;
-								columnsRect2 = shape.GetShapeBounds();
+								columnsRect2 = shape.Bounds;
 								columnsRect2.Height +=1;
 								System.Drawing.Brush columnsBrush = HeaderFormatStyle.BackgroundBrush(columnsRect2);
 								columnsRect2.Height -= 1;
@@ -864,11 +864,11 @@ namespace Janus.Windows.CalendarCombo
 						{
 							if(showHeader)
 							{
-                                dropDownVisualStyle.DrawBackgroundShape (graphics, shape.GetShapeBounds (), null, shape.GetShapeBounds (), shape.GetShapeBounds (), shape.GetLabelBounds (), null, false, null);
+                                dropDownVisualStyle.DrawBackgroundShape (graphics, shape.Bounds, null, shape.Bounds, shape.Bounds, shape.GetLabelBounds (), null, false, null);
 							}
 							else
 							{
-								RenderHeaderButton (graphics, shape.GetShapeBounds(), shape, hSAux);
+								RenderHeaderButton (graphics, shape.Bounds, shape, hSAux);
 							}
 						}
 
@@ -879,7 +879,7 @@ namespace Janus.Windows.CalendarCombo
 						}
 
 						// Header
-						RenderHeaderButtonText (graphics, shape, shape.GetShapeBounds(), hSAux);
+						RenderHeaderButtonText (graphics, shape, shape.Bounds, hSAux);
 
 						// Rest
 						RenderDayShapeParent (graphics, shape);
@@ -968,7 +968,7 @@ namespace Janus.Windows.CalendarCombo
                 {
                     MonthLayout shape = this.headersShape[row, column];
                     Rectangle bounds;
-                    bounds = shape.GetShapeBounds();
+                    bounds = shape.Bounds;
 
 					if (includeLabelSpace)
 						bounds.Inflate (-12, -1);
@@ -1035,14 +1035,14 @@ namespace Janus.Windows.CalendarCombo
 		{
 			if (selected)
 			{
-				return selectedMonthFS.BackgroundBrush (day.GetDeactivated());
+				return selectedMonthFS.BackgroundBrush (day.IsTrailing);
 			}
-			else if(day.GetDeactivated())
+			else if(day.IsTrailing)
 			{
-				return trailingMonthFS.BackgroundBrush(day.GetDeactivated());
+				return trailingMonthFS.BackgroundBrush(day.IsTrailing);
 			}
 
-			return globalMonthFS.BackgroundBrush (day.GetDeactivated());
+			return globalMonthFS.BackgroundBrush (day.IsTrailing);
 		}
 
 		private Font RenderDayShapeFont(CalendarDay day, CalendarFormatStyle globalMonthFS,
@@ -1054,7 +1054,7 @@ namespace Janus.Windows.CalendarCombo
 			{
                 rFont = selectedMonthFS.GetFont(this.Font);
             }
-			else if(day.GetDeactivated())
+			else if(day.IsTrailing)
 			{
 				rFont = trailingMonthFS.GetFont(this.Font);
 			}
@@ -1070,7 +1070,7 @@ namespace Janus.Windows.CalendarCombo
 			CalendarFormatStyle selectedMonthFS, CalendarFormatStyle trailingMonthFS, bool selected)
         {
             // Days outside the date limits are always drawn grey, whatever their style.
-            if (!(day.GetAvailable()))
+            if (!(day.IsEnabled))
             {
                 return new SolidBrush(SystemColors.GrayText);
             }
@@ -1080,7 +1080,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				rBrush = selectedMonthFS.GetForeBrush (ForeColor);
 			}
-			else if(day.GetDeactivated())
+			else if(day.IsTrailing)
 			{
 				rBrush = trailingMonthFS.GetForeBrush (ForeColor);
 			}
@@ -1124,7 +1124,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				day = ownerShape.GetDayHeader(i);
 
-                rectangle = day.GetShapeBounds();
+                rectangle = day.Bounds;
 				rectangle.Height = rectangle.Height - 1;
 
 				graphics.DrawLine(this.customPen, rectangle.Left, rectangle.Bottom, rectangle.Right, rectangle.Bottom);
@@ -1145,7 +1145,7 @@ namespace Janus.Windows.CalendarCombo
 					
 					// Only a shown day equal to the selected date gets the selected style, and not
 					// while the clear button has set selectedDayWithForeColor.
-					if(day.GetDay()==this._selDate && !this.selectedDayWithForeColor && day.GetDayShow())
+					if(day.Date==this._selDate && !this.selectedDayWithForeColor && day.GetDayShow())
                         todayDay = true;
                     else
                         todayDay = false;
@@ -1163,7 +1163,7 @@ namespace Janus.Windows.CalendarCombo
                         foreBrush = RenderDayForeBrush(day, globalMonthFS, selectedMonthFS, trailingMonthFS, todayDay);
                     }
 
-                    rectangle = day.GetShapeBounds();
+                    rectangle = day.Bounds;
 					graphics.FillRectangle (dayBrush, rectangle);
 
 					RectangleF rrect = rectangle;
@@ -1186,7 +1186,7 @@ namespace Janus.Windows.CalendarCombo
 								globalMonthFS, selectedMonthFS, trailingMonthFS, todayDay);
 						}
 
-						graphics.DrawString(day.GetText(), tf, foreBrush, rrect, format);
+						graphics.DrawString(day.Text, tf, foreBrush, rrect, format);
 
 						if(day.IsBolded())
 						{
@@ -1195,7 +1195,7 @@ namespace Janus.Windows.CalendarCombo
 							tf=null;
 						}
 
-						if(this.showTodayRect && day.GetDay()==DateTime.Today)
+						if(this.showTodayRect && day.Date==DateTime.Today)
 						{
                             Pen aPen=null;
 
@@ -1237,7 +1237,7 @@ namespace Janus.Windows.CalendarCombo
 					// The week number is computed from the last cell of the row minus six days,
 					// which is the row's first day. The iterator holds the first day of the week
 					// for the week rule.
-					DateTime lastDay = day.GetDay();
+					DateTime lastDay = day.Date;
                         
 					// Week numbers are drawn only on rows that have a shown day in the last or
 					// first column.
@@ -1247,7 +1247,7 @@ namespace Janus.Windows.CalendarCombo
 					if(day.GetDayShow())
 					{
 						int weekNumber = di.Calendar.GetWeekOfYear(lastDay.AddDays(-6),this.WeekRule,iterator);
-                        rectangle = day.GetShapeBounds();
+                        rectangle = day.Bounds;
 
                         RectangleF rectangle2 = rectangle;
 						rectangle2.X = (float)ownerShape.GetLabelBounds().X;
@@ -1255,11 +1255,11 @@ namespace Janus.Windows.CalendarCombo
 												this.CommonBoldedCustomFont,
 												this.customBrush, rectangle2, format);
 
-						headersBottom = day.GetShapeBounds().Bottom - 3;
+						headersBottom = day.Bounds.Bottom - 3;
 					}
 					else
 					{
-						headersBottom = day.GetShapeBounds().Top;
+						headersBottom = day.Bounds.Top;
 					}
 				
 					format.Alignment = StringAlignment.Far;
@@ -1269,7 +1269,7 @@ namespace Janus.Windows.CalendarCombo
 
 			if(this.weekNumbers)
 			{
-				headersTop = ownerShape.GetDayHeader (0).GetShapeBounds().Bottom;
+				headersTop = ownerShape.GetDayHeader (0).Bounds.Bottom;
 				// Draws the vertical separator between the week numbers and the days, from under
 				// the weekday header down to the last numbered row.
 				graphics.DrawLine(this.customPen, ownerShape.GetLabelBounds().Right, headersTop, ownerShape.GetLabelBounds().Right, headersBottom);
@@ -1429,7 +1429,7 @@ namespace Janus.Windows.CalendarCombo
             CalendarFormatStyle monthFS)
         {
             this.DrawText(g,
-                                            day.GetLabel(), monthFS.GetFont(this.HeaderFont), monthFS.GetForeBrush(this.ForeColor),
+                                            day.Caption, monthFS.GetFont(this.HeaderFont), monthFS.GetForeBrush(this.ForeColor),
                                             (RectangleF)rectangle,
                                             StringAlignment.Center, StringAlignment.Center,
                                             false);
@@ -1827,9 +1827,9 @@ namespace Janus.Windows.CalendarCombo
                 for (int currentColumn = 0; currentColumn < columns; currentColumn++)
                 {
                     MonthLayout shape = (headersShape [currentRow, currentColumn]);
-                    shape.SetMonth (iterator.Month);
+                    shape.Month = iterator.Month;
 
-                    shape.SetYear (iterator.Year);
+                    shape.Year = iterator.Year;
 					shape.SetMinDate(minDate);
 					shape.SetMaxDate(maxDate);
 
@@ -1852,8 +1852,8 @@ namespace Janus.Windows.CalendarCombo
 				// date of the bottom-right shape. HitTest(DateTime) and FindDay reject dates
 				// outside it.
 				this.ComputeAvailableBounds (new DateRange(
-					headersShape [0, 0].GetDateBounds().lowerDate,
-					headersShape [rows - 1, columns - 1].GetDateBounds().upperDate));
+					headersShape [0, 0].DateRange.lowerDate,
+					headersShape [rows - 1, columns - 1].DateRange.upperDate));
 			}
 
 			if (propagateAllChanges)
@@ -1981,16 +1981,16 @@ namespace Janus.Windows.CalendarCombo
 
 							// An annual date of 29 February is skipped in non-leap years, because
 							// new DateTime would throw for that day.
-							if(tmpDate.Month==2 && tmpDate.Day==29 && !DateTime.IsLeapYear(shape.GetYear()))
+							if(tmpDate.Month==2 && tmpDate.Day==29 && !DateTime.IsLeapYear(shape.Year))
 								continue;
 
-							DateTime date=new DateTime(shape.GetYear(),tmpDate.Month,tmpDate.Day);
+							DateTime date=new DateTime(shape.Year,tmpDate.Month,tmpDate.Day);
 
 							// The comparisons are strict, so an annual date that equals a shape's
 							// first or last boundary date is not bolded.
-							if(date>shape.GetDateBounds().lowerDate)
+							if(date>shape.DateRange.lowerDate)
 							{
-								if(date<shape.GetDateBounds().upperDate)
+								if(date<shape.DateRange.upperDate)
 								{
 									CalendarDay day=shape.GetDayAt(date);
 
@@ -2028,8 +2028,8 @@ namespace Janus.Windows.CalendarCombo
                 for (int column = 0; column < this.columns; column++)
                 {
                     MonthLayout shape = headersShape [row, column];
-                    if (tmpDate >= shape.GetDateBounds().lowerDate &&
-                        tmpDate <= shape.GetDateBounds().upperDate)
+                    if (tmpDate >= shape.DateRange.lowerDate &&
+                        tmpDate <= shape.DateRange.upperDate)
                     {
                         return shape;
                     }
@@ -2097,7 +2097,7 @@ namespace Janus.Windows.CalendarCombo
             CalendarDay day = this.HitTestPart(x, y, true);
 			if (day != null)
             {
-				return day.GetDay().Date;
+				return day.Date.Date;
 			}
 
 			return DateTime.MinValue;
@@ -2138,7 +2138,7 @@ namespace Janus.Windows.CalendarCombo
 
 			if(shape!=null)
 			{
-				Invalidate(shape.GetShapeBounds());
+				Invalidate(shape.Bounds);
 			}
 		}
         #endregion

@@ -77,11 +77,6 @@ namespace Janus.Windows.CalendarCombo
 		private bool isShown = true;
 		private bool isBolded;
 
-		internal System.DateTime GetDay()
-		{
-			return this.date;
-		}
-
 		internal bool GetDayShow()
 		{
 			return this.isShown;
@@ -90,26 +85,6 @@ namespace Janus.Windows.CalendarCombo
 		internal void SetDayShow(bool shown)
 		{
 			this.isShown = shown;
-		}
-
-		internal bool GetDeactivated()
-		{
-			return this.isTrailing;
-		}
-
-		internal bool GetAvailable()
-		{
-			return this.isEnabled;
-		}
-
-		internal System.Drawing.Rectangle GetShapeBounds()
-		{
-			return this.bounds;
-		}
-
-		internal string GetText()
-		{
-			return this.text;
 		}
 
 		internal bool IsBolded()

@@ -262,11 +262,6 @@ namespace Janus.Windows.CalendarCombo
 		private bool mouseOver;
 		private bool pressed;
 
-		internal Rectangle GetShapeBounds()
-		{
-			return bounds;
-		}
-
 		internal void SetShapeBounds(Rectangle shapeBounds)
 		{
 			bounds = shapeBounds;
@@ -300,41 +295,6 @@ namespace Janus.Windows.CalendarCombo
 			daysBounds = new Rectangle(location.X + margin, top + cellHeight, cellWidth * 7, cellHeight * 6);
 			monthSize = new Size(titleBounds.Width + gap.Width, headerHeight + cellHeight * 7 + gap.Height);
 			bounds = new Rectangle(location, monthSize);
-		}
-
-		internal DateRange GetDateBounds()
-		{
-			return dateRange;
-		}
-
-		internal int GetMonthIndex()
-		{
-			return index;
-		}
-
-		internal int GetMonth()
-		{
-			return month;
-		}
-
-		internal void SetMonth(int value)
-		{
-			month = value;
-		}
-
-		internal int GetYear()
-		{
-			return year;
-		}
-
-		internal void SetYear(int value)
-		{
-			year = value;
-		}
-
-		internal string GetLabel()
-		{
-			return Caption;
 		}
 
 		internal void SetMinDate(DateTime value)
