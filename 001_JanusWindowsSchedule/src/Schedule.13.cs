@@ -834,6 +834,16 @@ namespace Janus.Windows.Schedule
 				this.AllowVisualStyles = false;
 			}
 
+			// The plain rendering of the view (see Schedule.SimpleView.cs) is drawn instead of the
+			// grid, and the grid's paint-time layout is not run: its week layout moves the
+			// Schedule's date (GetFirstDayOfWeek) while painting.
+			if (this.UsesSimpleView())
+			{
+				this.PaintSimpleView(g);
+				base.OnPaint(e);
+				return;
+			}
+
 			OnPaintSchedule(g);
 
 			if (uiEffectsRequested && this.uiEffects == null)

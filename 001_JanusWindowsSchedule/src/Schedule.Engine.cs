@@ -141,14 +141,16 @@ namespace Janus.Windows.Schedule
 		private DateTime GetCurrentDate(DateTime date)
 		{
 			if (this.view == ScheduleView.WeekView)
-			{
-				int diff = ((int)date.DayOfWeek - (int)this.FirstDayOfWeekValue() + 7) % 7;
-				return date.Date.AddDays(-diff);
-			}
+				return this.WeekStart(date);
 			return date.Date;
 		}
 
-		private DayOfWeek FirstDayOfWeekValue() { return System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.FirstDayOfWeek; }
+		/// The first day (FirstDayOfWeek) of the week holding a date.
+		internal DateTime WeekStart(DateTime date)
+		{
+			int diff = ((int)date.DayOfWeek - this.GetDay(this.firstDayOfWeek) + 7) % 7;
+			return date.Date.AddDays(-diff);
+		}
 
 		private DateTime f(DateTime date) { return this.GetCurrentDate(date); }
 		private void f(Graphics g) { this.UpdateLayout(g); }

@@ -378,7 +378,8 @@ namespace Janus.Windows.Schedule
 			int panelWidth = 0;
 			int panelHeigth = 0;
 
-			Rectangle rect = ClientRectangle;
+			// The control's whole client area (base), not the inner rectangle this method computes.
+			Rectangle rect = base.ClientRectangle;
 			rect.Inflate(-this._indent, -this._indent);
 
 			if (_scrollBars == ScrollBars.None)

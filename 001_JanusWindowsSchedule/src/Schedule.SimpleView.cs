@@ -1,0 +1,171 @@
+using System;
+using System.Collections;
+using System.Drawing;
+using System.Globalization;
+using System.Windows.Forms;
+
+namespace Janus.Windows.Schedule
+{
+	// A plain rendering of the three views: day view as time rows of the interval with the
+	// appointments placed on them, week view as seven day columns, month view as a grid of weeks.
+	// Recurring appointments show their occurrences. The Schedule's own grid drawing (DrawGridDay,
+	// DrawGridWeek, DrawGridMonth over the layout of day columns and headers) does not draw
+	// anything yet in this reconstruction, so the plain rendering paints every view for now.
+	public partial class Schedule
+	{
+		private bool UsesSimpleView()
+		{
+			return true;
+		}
+
+		/// The appointments that overlap a range, recurring masters replaced by their occurrences.
+		internal ArrayList GetShownAppointments(DateTime start, DateTime end)
+		{
+			ArrayList result = new ArrayList();
+			if (this.appointments == null)
+				return result;
+			foreach (ScheduleAppointment a in this.appointments)
+			{
+				if (a.RecurrencePattern != null && a.RecurrencePattern.MasterAppointment == a)
+				{
+					ScheduleAppointment[] occurrences = a.RecurrencePattern.GetOccurrences(new DateRange(start, end));
+					if (occurrences != null)
+						result.AddRange(occurrences);
+				}
+				else if (a.StartTime < end && (a.EndTime > start || (a.EndTime == a.StartTime && a.StartTime >= start)))
+					result.Add(a);
+			}
+			result.Sort(new AppointmentStartComparer());
+			return result;
+		}
+
+		private class AppointmentStartComparer : IComparer
+		{
+			public int Compare(object x, object y)
+			{
+				return ((ScheduleAppointment)x).StartTime.CompareTo(((ScheduleAppointment)y).StartTime);
+			}
+		}
+
+		private void PaintSimpleView(Graphics g)
+		{
+			Rectangle area = this.ClientRectangle;
+			g.FillRectangle(SystemBrushes.Window, area);
+			if (area.Width < 20 || area.Height < 20)
+				return;
+			if (this.view == ScheduleView.MonthView)
+				this.PaintSimpleMonth(g, area);
+			else if (this.view == ScheduleView.DayView)
+				this.PaintSimpleDays(g, area, this.currentDate.Date, 1);
+			else
+				this.PaintSimpleDays(g, area, this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.WeekStart(this.currentDate), this.view == ScheduleView.WorkWeek ? 5 : 7);
+		}
+
+		private void PaintSimpleDays(Graphics g, Rectangle area, DateTime first, int days)
+		{
+			Font font = this.Font;
+			int header = font.Height + 8;
+			int navigator = 50;
+			int rowHeight = Math.Max(font.Height + 4, 18);
+			int slotMinutes = Math.Max(5, this.minuteInterval);
+			int firstRow = Math.Max(0, this.dayStartHour * 60 / slotMinutes);
+			int rows = Math.Max(1, (area.Height - header) / rowHeight);
+			DateTime firstTime = first.Date.AddMinutes(firstRow * slotMinutes);
+			// Day view opens at the working morning when nothing earlier was asked for.
+			if (this.dayStartHour == 0)
+				firstTime = first.Date.AddHours(8);
+			int columnWidth = Math.Max(10, (area.Width - navigator) / days);
+
+			using (Pen grid = new Pen(SystemColors.ControlLight))
+			using (Brush headerBrush = new SolidBrush(SystemColors.Control))
+			using (Brush text = new SolidBrush(SystemColors.ControlText))
+			using (Brush appBrush = new SolidBrush(Color.FromArgb(230, 238, 255)))
+			using (Pen appPen = new Pen(Color.SteelBlue))
+			{
+				StringFormat centre = new StringFormat();
+				centre.Alignment = StringAlignment.Center;
+				centre.LineAlignment = StringAlignment.Center;
+				g.FillRectangle(headerBrush, area.Left, area.Top, area.Width, header);
+				g.FillRectangle(headerBrush, area.Left, area.Top, navigator, area.Height);
+				for (int r = 0; r < rows; r++)
+				{
+					int y = area.Top + header + r * rowHeight;
+					DateTime t = firstTime.AddMinutes(r * slotMinutes);
+					g.DrawLine(grid, area.Left + navigator, y, area.Right, y);
+					if (t.Minute == 0)
+						g.DrawString(t.ToString("t", CultureInfo.CurrentCulture), font, text, area.Left + 2, y + 1);
+				}
+				for (int d = 0; d < days; d++)
+				{
+					int x = area.Left + navigator + d * columnWidth;
+					DateTime day = first.AddDays(d);
+					g.DrawLine(grid, x, area.Top, x, area.Bottom);
+					g.DrawString(day.ToString(days == 1 ? "D" : "ddd d", CultureInfo.CurrentCulture), font, text,
+						new RectangleF(x, area.Top, columnWidth, header), centre);
+					foreach (ScheduleAppointment a in this.GetShownAppointments(day, day.AddDays(1)))
+					{
+						double top = (a.StartTime - firstTime.AddDays(d)).TotalMinutes / slotMinutes;
+						double length = Math.Max(1.0, (a.EndTime - a.StartTime).TotalMinutes / slotMinutes);
+						if (a.StartTime.Date < day) { top = 0; }
+						if (top + length < 0 || top > rows)
+							continue;
+						if (top < 0) { length += top; top = 0; }
+						Rectangle box = new Rectangle(x + 3, area.Top + header + (int)(top * rowHeight) + 1,
+							columnWidth - 6, Math.Max(rowHeight - 2, (int)(length * rowHeight) - 2));
+						g.FillRectangle(appBrush, box);
+						g.DrawRectangle(appPen, box);
+						g.DrawString(a.StartTime.ToString("t", CultureInfo.CurrentCulture) + " " + a.Text, font, text, box);
+					}
+				}
+				g.DrawRectangle(SystemPens.ControlDark, area.Left, area.Top, area.Width - 1, area.Height - 1);
+			}
+		}
+
+		private void PaintSimpleMonth(Graphics g, Rectangle area)
+		{
+			Font font = this.Font;
+			int header = font.Height + 8;
+			DateTime monthStart = new DateTime(this.currentDate.Year, this.currentDate.Month, 1);
+			DateTime first = this.WeekStart(monthStart);
+			int weeks = 6;
+			int columnWidth = Math.Max(10, area.Width / 7);
+			int rowHeight = Math.Max(10, (area.Height - header) / weeks);
+			using (Pen grid = new Pen(SystemColors.ControlDark))
+			using (Brush headerBrush = new SolidBrush(SystemColors.Control))
+			using (Brush text = new SolidBrush(SystemColors.ControlText))
+			using (Brush grey = new SolidBrush(SystemColors.GrayText))
+			using (Brush appBrush = new SolidBrush(Color.FromArgb(230, 238, 255)))
+			{
+				StringFormat centre = new StringFormat();
+				centre.Alignment = StringAlignment.Center;
+				centre.LineAlignment = StringAlignment.Center;
+				g.FillRectangle(headerBrush, area.Left, area.Top, area.Width, header);
+				for (int d = 0; d < 7; d++)
+					g.DrawString(first.AddDays(d).ToString("dddd", CultureInfo.CurrentCulture), font, text,
+						new RectangleF(area.Left + d * columnWidth, area.Top, columnWidth, header), centre);
+				for (int w = 0; w < weeks; w++)
+				{
+					for (int d = 0; d < 7; d++)
+					{
+						DateTime day = first.AddDays(w * 7 + d);
+						Rectangle cell = new Rectangle(area.Left + d * columnWidth, area.Top + header + w * rowHeight, columnWidth, rowHeight);
+						g.DrawRectangle(grid, cell);
+						g.DrawString(day.Day == 1 ? day.ToString("MMM d", CultureInfo.CurrentCulture) : day.Day.ToString(CultureInfo.CurrentCulture),
+							font, day.Month == this.currentDate.Month ? text : grey, cell.Left + 2, cell.Top + 1);
+						int line = 1;
+						foreach (ScheduleAppointment a in this.GetShownAppointments(day, day.AddDays(1)))
+						{
+							int y = cell.Top + 1 + line * (font.Height + 1);
+							if (y + font.Height > cell.Bottom)
+								break;
+							Rectangle box = new Rectangle(cell.Left + 2, y, cell.Width - 4, font.Height);
+							g.FillRectangle(appBrush, box);
+							g.DrawString(a.StartTime.ToString("t", CultureInfo.CurrentCulture) + " " + a.Text, font, text, box);
+							line++;
+						}
+					}
+				}
+			}
+		}
+	}
+}
