@@ -301,7 +301,7 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// A style already carrying this visual style is left alone, so its properties are not
 			// reset again.
-			if (e.AppliedVisualStyle != visualStyle)
+			if (e.visualStyle != visualStyle)
 				e.ApplyVisualStyle(visualStyle);
 		}
 
@@ -575,7 +575,7 @@ namespace Janus.Windows.ExplorerBar
 						break;
 
                     case Janus.Windows.ExplorerBar.BackgroundThemeStyle.Items:
-                        brush = new SolidBrush(Color.FromArgb(alpha, this.themeBuilder.GetItemsBackColor()));
+                        brush = new SolidBrush(Color.FromArgb(alpha, this.themeBuilder.GroupBackColor));
 						g.FillRectangle(brush, rect);
 						break;
 

@@ -914,18 +914,6 @@ namespace Janus.Windows.ExplorerBar
         }
 
         /// <summary>
-        /// Disposes every cached GDI object, including a Font that may have been assigned from
-        /// outside. The caller must not use that Font afterwards.
-        /// </summary>
-        /// <summary>
-        /// The visual style whose defaults ApplyVisualStyle set last.
-        /// </summary>
-        internal VisualStyle AppliedVisualStyle
-        {
-            get { return this.visualStyle; }
-        }
-
-        /// <summary>
         /// Set by a container control once it has painted with this style.
         /// </summary>
         internal bool AlreadyConfigured;
@@ -942,6 +930,10 @@ namespace Janus.Windows.ExplorerBar
             }
         }
 
+        /// <summary>
+        /// Disposes every cached GDI object, including a Font that may have been assigned from
+        /// outside. The caller must not use that Font afterwards.
+        /// </summary>
         internal void DisposeResources()
         {
             if (backgroundBrush != null)

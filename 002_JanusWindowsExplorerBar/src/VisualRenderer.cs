@@ -985,14 +985,6 @@ namespace Janus.Windows.ExplorerBar
 		}
 
 		/// <summary>
-		/// Background color of the themed items area.
-		/// </summary>
-		internal Color GetItemsBackColor()
-		{
-			return GroupBackColor;
-		}
-
-		/// <summary>
 		/// A new brush of the themed item text; the caller disposes it.
 		/// </summary>
 		internal Brush GetItemColor(bool isSelected)
