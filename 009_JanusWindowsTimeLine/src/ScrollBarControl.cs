@@ -135,6 +135,10 @@ namespace Janus.Windows.TimeLine
 
 		private void LayoutParts()
 		{
+			// The constructor sets the width or height before the find buttons exist; they are
+			// laid out at its end.
+			if (this.findPrevious == null)
+				return;
 			Rectangle r = this.ClientRectangle;
 			bool buttons = this.showFindButtons && this.bar is HScrollBar;
 			this.findPrevious.Visible = buttons;

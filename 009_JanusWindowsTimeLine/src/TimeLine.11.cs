@@ -851,6 +851,11 @@ namespace Janus.Windows.TimeLine
 				{
 					parentRow = parentRow.Parent;
 				}
+				// A laid-out item's group row is the one its row shows.
+				if (parentRow != null && parentRow.GroupRow != null)
+				{
+					return parentRow.GroupRow;
+				}
 				return this.GetGroupRow(item.GetValue(Groups[groups.Count - 1].Field), groups.Count - 1, parentRow);
 			}
 			return null;

@@ -1012,7 +1012,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void DrawTimeline(Graphics graphics)
 		{
-			base.ShowHorizontalScroll = true;
+			base.HScroll.Enabled = true;
 			ComputeDateTierCoordinates();
 			if (visibleRows != null && visibleRows.Count > 0)
 			{
@@ -1194,14 +1194,14 @@ namespace Janus.Windows.TimeLine
 
 
 
-			// ShowHorizontalScroll is turned off only when the whole MinDate..MaxDate span is already in view.
+			// The horizontal bar is disabled only when the whole MinDate..MaxDate span is already in view.
 			if (FirstDate <= MinDate && lastDate >= MaxDate)
 			{
-				base.ShowHorizontalScroll = false;
+				base.HScroll.Enabled = false;
 			}
 			else
 			{
-				base.ShowHorizontalScroll = true;
+				base.HScroll.Enabled = true;
 			}
 
 			// visibleStartPixel and visibleEndPixel bound the visible range in intervals from MinDate;
@@ -1307,6 +1307,7 @@ namespace Janus.Windows.TimeLine
 		private void CalculateInitialTimeLineMeasures(Graphics g)
 		{
 			intervalWidth = Math.Max(1, 84 * intervalSize / 100);
+			measuresPending = true;
 		}
 
 		/// <summary>

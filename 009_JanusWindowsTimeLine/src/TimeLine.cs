@@ -192,7 +192,7 @@ namespace Janus.Windows.TimeLine
         /// handling is skipped.
         /// </summary>
         private DateTime rangeAnchor;
-        private GroupMode defaultGroupMode;
+        private GroupMode defaultGroupMode = GroupMode.Expanded;
         private BackgroundImageDrawMode backgroundImageDrawMode;
         private TimeSpan dayStart;
         private TimeSpan dayEnd;

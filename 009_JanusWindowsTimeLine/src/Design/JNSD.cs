@@ -74,7 +74,7 @@ namespace Janus.Windows.TimeLine.Design
 			ShowDialog();
 		}
 		/// <summary>
-		/// Shows the dialog with caller-supplied text in the licence panel. This always hides the
+		/// Shows the window with caller-supplied text in the licence panel. This always hides the
 		/// registration panel, the same way as the non-null path above.
 		/// </summary>
 		internal void a(string text)
@@ -85,7 +85,9 @@ namespace Janus.Windows.TimeLine.Design
 			Size clientSize = base.ClientSize;
 			clientSize.Height -= panelBottomLic.Height;
 			base.ClientSize =  clientSize;
-			ShowDialog();
+			// Shown without blocking, so the program that made the control goes on running while
+			// the licence notice stays on screen.
+			Show();
 		}
 		protected override void OnLoad(EventArgs e)
 		{

@@ -1,0 +1,58 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using Janus.Windows.TimeLine;
+
+// A window with a TimeLine showing a few tasks of a small table, grouped by their team. Each item
+// is printed with the rectangle the TimeLine placed it in. With a number of seconds as argument
+// the window closes by itself after them.
+static class Program
+{
+    [STAThread]
+    static void Main(string[] args)
+    {
+        DataTable tasks = new DataTable("Tasks");
+        tasks.Columns.Add("Start", typeof(DateTime));
+        tasks.Columns.Add("End", typeof(DateTime));
+        tasks.Columns.Add("Title", typeof(string));
+        tasks.Columns.Add("Team", typeof(string));
+        DateTime day = DateTime.Today;
+        tasks.Rows.Add(day, day.AddDays(2), "Plan", "Design");
+        tasks.Rows.Add(day.AddDays(1), day.AddDays(4), "Sketch", "Design");
+        tasks.Rows.Add(day.AddDays(2), day.AddDays(5), "Build", "Works");
+        tasks.Rows.Add(day.AddDays(6), day.AddDays(8), "Test", "Works");
+
+        Form form = new Form();
+        form.Text = "TimeLine example";
+        form.ClientSize = new Size(760, 320);
+
+        TimeLine timeLine = new TimeLine();
+        timeLine.Dock = DockStyle.Fill;
+        timeLine.StartTimeMember = "Start";
+        timeLine.EndTimeMember = "End";
+        timeLine.TextMember = "Title";
+        TimeLineField team = new TimeLineField("Team");
+        team.Key = "Team";
+        timeLine.Fields.Add(team);
+        timeLine.Groups.Add(new TimeLineGroup(team));
+        form.Controls.Add(timeLine);
+        timeLine.DataSource = tasks;
+        timeLine.FirstDate = day.AddDays(-1);
+
+        form.Shown += delegate
+        {
+            timeLine.Refresh();
+            foreach (TimeLineItem item in timeLine.Items)
+                Console.WriteLine("{0} {1:yyyy-MM-dd}..{2:yyyy-MM-dd} {3}", item.Text, item.StartTime, item.EndTime, item.ParentRow != null ? item.ParentRow.GroupCaption : "");
+        };
+        if (args.Length > 0)
+        {
+            Timer close = new Timer();
+            close.Interval = int.Parse(args[0]) * 1000;
+            close.Tick += delegate { form.Close(); };
+            close.Start();
+        }
+        Application.Run(form);
+    }
+}
