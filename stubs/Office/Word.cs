@@ -247,8 +247,8 @@ namespace Microsoft.Office.Interop.Word
         private string Text => Doc.Text.ToString(start, end - start);
 
         /// <summary>Unit 6 (wdStory) moves to the start of the document; Extend 1 keeps the other end.</summary>
-        public int HomeKey(object Unit = null, object Extend = null) { if (Convert.ToInt32(Extend ?? 0) == 1) start = 0; else MoveTo(0); return 0; }
-        public int EndKey(object Unit = null, object Extend = null) { int n = Doc.Text.Length; if (Convert.ToInt32(Extend ?? 0) == 1) end = n; else MoveTo(n); return 0; }
+        public void HomeKey(object Unit = null, object Extend = null) { if (Convert.ToInt32(Extend ?? 0) == 1) start = 0; else MoveTo(0); }
+        public void EndKey(object Unit = null, object Extend = null) { int n = Doc.Text.Length; if (Convert.ToInt32(Extend ?? 0) == 1) end = n; else MoveTo(n); }
 
         /// <summary>A page break (7, the default) or any other break, as a form feed.</summary>
         public void InsertBreak(object Type = null) => Insert("\f");
