@@ -526,12 +526,11 @@ namespace Janus.Windows.GridEX
         }
 
         /// <summary>Ends the edit under way and writes the new-record row to the bound list.</summary>
-        public bool UpdateData()
+        public void UpdateData()
         {
             if (view.IsCurrentCellInEditMode) view.EndEdit();
             if (rows.Any(r => r.pending != null)) CommitNewRecord();
             (GetRow()?.DataRow as IEditableObject)?.EndEdit();
-            return true;
         }
 
         private void CommitNewRecord()

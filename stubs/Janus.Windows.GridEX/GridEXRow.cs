@@ -27,7 +27,7 @@ namespace Janus.Windows.GridEX
         public int Position { get; internal set; }
         public int RowIndex => Position;
         public GridEXCellCollection Cells { get; }
-        public bool BeginEdit() { (DataRow as IEditableObject)?.BeginEdit(); return true; }
+        public void BeginEdit() { (DataRow as IEditableObject)?.BeginEdit(); }
         public void EndEdit() { (DataRow as IEditableObject)?.EndEdit(); }
 
         internal object GetValue(GridEXColumn column)
