@@ -29,13 +29,13 @@ Public Class ComputerUserInfo
 
     Public ReadOnly Property Manufacturer() As String
         Get
-            Return ""
+            Return ReadDmi("sys_vendor")
         End Get
     End Property
 
     Public ReadOnly Property Model() As String
         Get
-            Return ""
+            Return ReadDmi("product_name")
         End Get
     End Property
 
@@ -60,6 +60,16 @@ Public Class ComputerUserInfo
             Return Environment.GetFolderPath(Environment.SpecialFolder.Windows)
         End Get
     End Property
+
+    ' The machine's record of itself in its firmware tables, as the system shows them
+    ' (/sys/class/dmi/id); empty where the system shows none.
+    Private Function ReadDmi(ByVal name As String) As String
+        Try
+            Return IO.File.ReadAllText("/sys/class/dmi/id/" & name).Trim()
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
 
 End Class
 End Namespace
