@@ -5,7 +5,7 @@ using System.Windows.Forms;
 using Janus.Windows.TimeLine;
 
 // A window with a TimeLine showing a few tasks of a small table, grouped by their team. Each item
-// is printed with the rectangle the TimeLine placed it in. With a number of seconds as argument
+// is printed with its dates and the group row it was placed under. With a number of seconds as argument
 // the window closes by itself after them.
 static class Program
 {
@@ -29,23 +29,29 @@ static class Program
 
         TimeLine timeLine = new TimeLine();
         timeLine.Dock = DockStyle.Fill;
-        timeLine.StartTimeMember = "Start";
-        timeLine.EndTimeMember = "End";
-        timeLine.TextMember = "Title";
         TimeLineField team = new TimeLineField("Team");
         team.Key = "Team";
         timeLine.Fields.Add(team);
         timeLine.Groups.Add(new TimeLineGroup(team));
         form.Controls.Add(timeLine);
+        // The members are mapped once the TimeLine is bound to the table.
         timeLine.DataSource = tasks;
+        timeLine.StartTimeMember = "Start";
+        timeLine.EndTimeMember = "End";
+        timeLine.TextMember = "Title";
         timeLine.FirstDate = day.AddDays(-1);
 
-        form.Shown += delegate
+        Timer report = new Timer();
+        report.Interval = 500;
+        report.Tick += delegate
         {
+            report.Stop();
             timeLine.Refresh();
+            Console.WriteLine("{0} items", timeLine.Items.Count);
             foreach (TimeLineItem item in timeLine.Items)
-                Console.WriteLine("{0} {1:yyyy-MM-dd}..{2:yyyy-MM-dd} {3}", item.Text, item.StartTime, item.EndTime, item.ParentRow != null ? item.ParentRow.GroupCaption : "");
+                Console.WriteLine("{0} {1:yyyy-MM-dd}..{2:yyyy-MM-dd} in{3}", item.Text, item.StartTime, item.EndTime, item.ParentRow != null ? item.ParentRow.GroupCaption : " no group");
         };
+        report.Start();
         if (args.Length > 0)
         {
             Timer close = new Timer();

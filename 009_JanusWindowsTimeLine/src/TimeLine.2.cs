@@ -148,9 +148,9 @@ namespace Janus.Windows.TimeLine
 					
 					firstDate = value;
 					OnFirstDateChanged(EventArgs.Empty);
-					// Reset runs only when the stored value actually changed, after
-					// FirstDateChanged has been raised.
-					Reset();
+					// The items are placed again only when the stored value actually changed,
+					// after FirstDateChanged has been raised.
+					InvalidateItems();
 				}
 			}
 		}
@@ -302,7 +302,7 @@ namespace Janus.Windows.TimeLine
 		public void SetDataBinding(object dataSource, string dataMember)
 		{
 			this.SetDataBinding(dataSource, new BindingMemberInfo(dataMember), true);
-			Reset();
+			InvalidateLayout();
 		}
 
 		#region IJanusXML Members

@@ -139,8 +139,8 @@ namespace Janus.Windows.TimeLine
         private int itemHeight;
         private float columnWidth;
         private RowInfoCollection tierRenderer;
-        private DateTime minDate;
-        private DateTime maxDate;
+        private DateTime minDate = DateTime.MinValue.AddMonths(1);
+        private DateTime maxDate = DateTime.MaxValue.Date.AddYears(-1);
         private ArrayList topTierCells;
         private ArrayList middleTierCells;
         private bool initialized;
