@@ -506,7 +506,7 @@ namespace Janus.Windows.Schedule
                 force = true;
 
             // When N() is set, the passed source and member aren't stored, and binding goes
-            // through aea, which V() creates when it is missing. Without a BindingContext, a fresh
+            // through aea, which CreateAutoTable() creates when it is missing. Without a BindingContext, a fresh
             // one is used.
             if (!N())
             {
@@ -548,7 +548,7 @@ namespace Janus.Windows.Schedule
                 if (autoTable == null)
                 {
                     force = true;
-                    V();
+                    CreateAutoTable();
                 }
                 if (autoTable != null)
                 {

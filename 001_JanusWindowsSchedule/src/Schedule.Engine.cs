@@ -169,7 +169,6 @@ namespace Janus.Windows.Schedule
 		private void aC() { this.Invalidate(); }
 		private void o() { this.Invalidate(); }
 		private void w() { this.Invalidate(); }
-		private void V() { this.autoTable = new DataTable("Appointments"); }
 		internal void m() { this.appointmentsLayoutDirty = true; this.Invalidate(); }
 
 		/// The calendar's "go to date" hand-off: shows the date in the current view.
@@ -438,7 +437,9 @@ namespace Janus.Windows.Schedule
 		/// Accepts an appointment into the collection: it gets this Schedule.
 		internal bool w(ScheduleAppointment app) { return app != null; }
 
-		/// When bound, names that are not written back to the data source.
+		/// Whether binding goes through the Schedule's own table (CreateAutoTable). The appointments
+		/// added in code are not written to that table, so a reload from it would drop them; the
+		/// unbound Schedule keeps them in its collection instead and this stays false.
 		private bool N() { return false; }
 		private string R() { return this.GetStartMember(); }
 		private string Q() { return this.GetEndMember(); }
@@ -466,14 +467,14 @@ namespace Janus.Windows.Schedule
 		#endregion
 
 		#region data binding helpers (Schedule.7, Schedule.9)
-		/// Reads the appointments of the bound list again.
-		private void LoadAppointments() { this.RefreshData(); }
+		/// Reads the appointments of the bound list again, with the column descriptors of the current members.
+		private void LoadAppointments() { this.BindingFieldsChanged(); this.RefreshData(); }
 		/// Wires a currency manager: it becomes the list the appointments are read from.
 		private void a(CurrencyManager manager) { this.currencyManager = manager; this.ListManager = manager; }
 		/// A row was added to the bound list.
 		private void b(int index) { if (index >= 0) this.AddAppointmentFromSource(index); }
-		/// The data source is being cleared (true) or replaced (false): pending edits end.
-		private void c(bool clearing) { if (clearing) this.appointmentIndex.Clear(); }
+		/// Unbound (true) the Schedule keeps its appointments in its own table; bound (false) it reads the data source's columns.
+		private void c(bool autoMap) { this.AutoMapFields = autoMap; }
 		/// Area styles changed: cached style objects are dropped.
 		private void c() { this.Invalidate(); }
 		/// Relayout of the day view before a typed character starts an appointment.

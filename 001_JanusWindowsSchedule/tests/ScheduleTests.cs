@@ -183,6 +183,7 @@ namespace Janus.Windows.Schedule.Tests
                     schedule.DrawToBitmap(bmp, new System.Drawing.Rectangle(0, 0, 640, 480));
                 Application.DoEvents();
                 Assert.Equal(v, schedule.View);
+                Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
             }
         }
 
@@ -210,6 +211,33 @@ namespace Janus.Windows.Schedule.Tests
             Assert.Contains(p.Exceptions.Cast<RecurrenceException>(), e => e.OriginalDate.Date == Day(5) && e.Deleted);
             DateTime[] after = p.GetOccurrences(new DateRange(Day(1), Day(20))).Select(o => o.StartTime.Date).OrderBy(d => d).ToArray();
             Assert.Equal(new[] { Day(4), Day(6), Day(7) }, after);
+        }
+
+        [Fact]
+        public void BoundRowsBecomeAppointments()
+        {
+            // As TalneVio's calendar binds it: a DataSet table with start, end, subject and notes.
+            System.Data.DataSet ds = new System.Data.DataSet();
+            System.Data.DataTable table = ds.Tables.Add("tblCalendarItems");
+            table.Columns.Add("StartDateTime", typeof(DateTime));
+            table.Columns.Add("EndDateTime", typeof(DateTime));
+            table.Columns.Add("Subject", typeof(string));
+            table.Columns.Add("Notes", typeof(string));
+            table.Rows.Add(Day(4).AddHours(9), Day(4).AddHours(10), "Viewing", "Keys at the desk");
+            table.Rows.Add(Day(6).AddHours(15), Day(6).AddHours(16), "Closing", "");
+            schedule.StartTimeMember = "StartDateTime";
+            schedule.EndTimeMember = "EndDateTime";
+            schedule.TextMember = "Subject";
+            schedule.DescriptionMember = "Notes";
+            schedule.DataSource = ds;
+            schedule.DataMember = "tblCalendarItems";
+            schedule.Refetch();
+
+            ScheduleAppointment[] onFourth = schedule.GetAppointmentsFromRange(new DateRange(Day(4), Day(5)));
+            Assert.Single(onFourth);
+            Assert.Equal("Viewing", onFourth[0].Text);
+            Assert.Equal("Keys at the desk", onFourth[0].Description);
+            Assert.Equal(Day(6).AddHours(15), StartsOn(Day(6)).Single());
         }
 
         [Fact]
