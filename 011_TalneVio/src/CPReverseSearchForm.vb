@@ -394,6 +394,21 @@ Public Class CPReverseSearchForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' The selected contacts become related contacts of the deal this window was opened for
+    ''' (OpenFormForDeal).
+    ''' </summary>
+    Private Sub cmdImportToTransaction_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim contactucs As New ArrayList
+        If deal Is Nothing Or gexResults.SelectedItems.Count = 0 Then Exit Sub
+        For i As Integer = 0 To gexResults.SelectedItems.Count - 1
+            contactucs.Add(CLng(Val(gexResults.SelectedItems.Item(i).GetRow.Cells("Hidden_ContactUC").Value & "")))
+        Next
+        If TransactionForm.ImportContactsToDeal(CLng(Val(deal.DealUC & "")), contactucs) Then
+            MsgBoxes.StandardInformation(contactucs.Count & " contact(s) imported to the transaction.")
+        End If
+    End Sub
+
     Private Sub gexResults_RowCountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles gexResults.RowCountChanged
         ' Every action button depends on the grid having at least one row, so all of them are
         ' switched together here.

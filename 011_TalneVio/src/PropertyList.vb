@@ -307,6 +307,27 @@ Public Class PropertyList
         End If
     End Sub
 
+    ''' <summary>
+    ''' The contact the list was searched for becomes a related contact of the transactions of the
+    ''' selected property; the first of them is opened.
+    ''' </summary>
+    Private Sub cmdImportToTransaction_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim propertyuc As Long = Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexResults, "Code", True, True) & "")
+        Dim deals As ZallaLix.clsDealCollection
+        Dim contactucs As New ArrayList
+        If propertyuc = 0 Then Exit Sub
+        deals = New SRBusinessLogic.SRBLDeal().GetDealCollection(propertyuc)
+        If deals Is Nothing OrElse deals.Count = 0 Then
+            MsgBoxes.StandardInformation("This property has no transaction to import into.")
+            Exit Sub
+        End If
+        contactucs.Add(CLng(ContactUC))
+        For i As Integer = 0 To deals.Count - 1
+            TransactionForm.ImportContactsToDeal(CLng(Val(deals(i).DealUC & "")), contactucs)
+        Next
+        TransactionForm.OpenForm(CLng(Val(deals(0).DealUC & "")), False)
+    End Sub
+
     Private Sub cmdExportToExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExportToExcel.Click
         TalneVio.Global.MicrosoftOffice._Excel.ExportGridExToExcel(gexResults, "", True, "", "", False)
 

@@ -135,6 +135,39 @@ Partial Public Class TransactionForm
     End Sub
 #End Region
 
+#Region "Import"
+    ''' <summary>
+    ''' Adds the given contacts to the deal's related contacts (those already related are skipped)
+    ''' and saves the deal; an open window of the deal refreshes its contact list. Used by the
+    ''' Import To Transaction buttons of the search result windows.
+    ''' </summary>
+    Public Shared Function ImportContactsToDeal(ByVal DealUC As Long, ByVal ContactUCs As ArrayList) As Boolean
+        Dim objDeal As New SRBusinessLogic.SRBLDeal
+        Dim deal As ZallaLix.clsDeal = objDeal.GetDeal(DealUC)
+        Dim rc As ZallaLix.clsDealRelatedContact
+        Dim found As Boolean
+        Dim f As TransactionForm
+
+        If deal Is Nothing Then Return False
+        If deal.DealRelatedContactCollection Is Nothing Then deal.DealRelatedContactCollection = New ZallaLix.clsDealRelatedContactCollection
+        For Each contactuc As Long In ContactUCs
+            found = False
+            For i As Integer = 0 To deal.DealRelatedContactCollection.Count - 1
+                If Val(deal.DealRelatedContactCollection(i).DealRelatedContactsABookUC_FK & "") = contactuc Then found = True
+            Next
+            If Not found And contactuc <> 0 Then
+                rc = New ZallaLix.clsDealRelatedContact
+                rc.DealRelatedContactsDealUC_FK = CStr(DealUC)
+                rc.DealRelatedContactsABookUC_FK = CStr(contactuc)
+                deal.DealRelatedContactCollection.Add(rc)
+            End If
+        Next
+        If objDeal.SaveDeal(deal) = 0 Then Return False
+        If TalneVioApp.MainForm.CheckIfOpen(CInt(DealUC), f, "TransactionForm") Then f.RefreshAllContactCombos()
+        Return True
+    End Function
+#End Region
+
 #Region "Save and close"
     Private Function SaveTransaction() As Boolean
         If mDeal Is Nothing Then Return False
