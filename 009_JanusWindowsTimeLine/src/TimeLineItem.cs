@@ -1069,8 +1069,8 @@ namespace Janus.Windows.TimeLine
                     return this.BoundItem.DataRow;
                 // The row is looked up by this item's index in the bound list, so that index must
                 // match the list's order.
-                if (this.indexInCollection >= 0 && this.TimeLine != null && this.TimeLine.GetListManager() != null)
-					return this.TimeLine.GetListManager().List[this.indexInCollection];
+                if (this.ownerIndex >= 0 && this.TimeLine != null && this.TimeLine.GetListManager() != null)
+					return this.TimeLine.GetListManager().List[this.ownerIndex];
                 return null;
             }
         }

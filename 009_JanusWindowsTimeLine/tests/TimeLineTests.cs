@@ -1,0 +1,148 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.IO;
+using System.Windows.Forms;
+using Janus.Windows.Common;
+using Janus.Windows.TimeLine;
+using Xunit;
+
+public class TimeLineTests : IDisposable
+{
+    private readonly DateTime day = new DateTime(2026, 3, 2);
+    private readonly Form form = new Form();
+    private readonly TimeLine timeLine = new TimeLine();
+    private readonly TimeLineField team;
+
+    // Four tasks of two teams on a day scale 84 pixels wide per day, starting one day before the
+    // first task; the TimeLine is shown so that it lays its items out.
+    public TimeLineTests()
+    {
+        DataTable tasks = new DataTable("Tasks");
+        tasks.Columns.Add("Start", typeof(DateTime));
+        tasks.Columns.Add("End", typeof(DateTime));
+        tasks.Columns.Add("Title", typeof(string));
+        tasks.Columns.Add("Team", typeof(string));
+        tasks.Rows.Add(day, day.AddDays(2), "Plan", "Design");
+        tasks.Rows.Add(day.AddDays(1), day.AddDays(4), "Sketch", "Design");
+        tasks.Rows.Add(day.AddDays(2), day.AddDays(5), "Build", "Works");
+        tasks.Rows.Add(day.AddDays(6), day.AddDays(8), "Test", "Works");
+        form.ClientSize = new Size(900, 400);
+        timeLine.Dock = DockStyle.Fill;
+        team = new TimeLineField("Team");
+        team.Key = "Team";
+        timeLine.Fields.Add(team);
+        timeLine.Groups.Add(new TimeLineGroup(team));
+        form.Controls.Add(timeLine);
+        timeLine.DataSource = tasks;
+        timeLine.StartTimeMember = "Start";
+        timeLine.EndTimeMember = "End";
+        timeLine.TextMember = "Title";
+        timeLine.FirstDate = day.AddDays(-1);
+        form.Show();
+        Redraw();
+    }
+
+    public void Dispose()
+    {
+        form.Dispose();
+    }
+
+    private void Redraw()
+    {
+        Application.DoEvents();
+        timeLine.Refresh();
+        Application.DoEvents();
+    }
+
+    private TimeLineItem Item(string text)
+    {
+        foreach (TimeLineItem item in timeLine.Items)
+            if (item.Text == text)
+                return item;
+        return null;
+    }
+
+    // The topmost client y at which the item is hit at x, or -1.
+    private int RowOf(string text, int x)
+    {
+        for (int y = 0; y < timeLine.Height; y++)
+        {
+            TimeLineItem item = timeLine.GetItemAt(x, y);
+            if (item != null && item.Text == text)
+                return y;
+        }
+        return -1;
+    }
+
+    [Fact]
+    public void ItemsArePlacedAtTheirDatesOnTheTimescale()
+    {
+        int dayWidth = timeLine.IntervalWidth;
+        // Plan runs from the second to the fourth day column, Test from the eighth.
+        Assert.True(RowOf("Plan", dayWidth + dayWidth / 2) >= 0);
+        Assert.True(RowOf("Plan", 2 * dayWidth + dayWidth / 2) >= 0);
+        Assert.Equal(-1, RowOf("Plan", dayWidth / 2));
+        Assert.True(RowOf("Test", 7 * dayWidth + dayWidth / 2) >= 0);
+        // Overlapping items of one group go into separate lanes.
+        Assert.True(RowOf("Sketch", 2 * dayWidth + dayWidth / 2) > RowOf("Plan", 2 * dayWidth + dayWidth / 2));
+    }
+
+    [Fact]
+    public void ItemsAreGroupedByTheFieldAndGroupsSorted()
+    {
+        Assert.Equal(" Design", Item("Plan").ParentRow.GroupCaption.TrimEnd());
+        Assert.Equal(" Works", Item("Build").ParentRow.GroupCaption.TrimEnd());
+        int x = 3 * timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
+        Assert.True(RowOf("Build", x) > RowOf("Sketch", x));
+
+        // A descending group puts the Works rows above the Design rows.
+        timeLine.Groups.Clear();
+        timeLine.Groups.Add(new TimeLineGroup(team, Janus.Windows.TimeLine.SortOrder.Descending));
+        timeLine.Refetch();
+        Redraw();
+        Assert.True(RowOf("Build", x) < RowOf("Sketch", x));
+    }
+
+    [Fact]
+    public void FilterKeepsOnlyMatchingItems()
+    {
+        timeLine.FilterCondition = new TimeLineFilterCondition(team, ConditionOperator.Equal, "Works");
+        Redraw();
+        Assert.Equal(2, timeLine.Items.Count);
+        Assert.Null(Item("Plan"));
+        Assert.NotNull(Item("Build"));
+
+        timeLine.RemoveFilter();
+        Redraw();
+        Assert.Equal(4, timeLine.Items.Count);
+    }
+
+    [Fact]
+    public void FormatConditionNeedsAFieldOrAFilter()
+    {
+        timeLine.FormatConditions.Add(new TimeLineFormatCondition(team, ConditionOperator.Equal, "Design"));
+        Assert.Equal(1, timeLine.FormatConditions.Count);
+        // A condition with neither a field nor a filter condition is refused.
+        Assert.Throws<ArgumentException>(() => timeLine.FormatConditions.Add(new TimeLineFormatCondition()));
+        Assert.Equal(1, timeLine.FormatConditions.Count);
+    }
+
+    [Fact]
+    public void LayoutIsSavedAndLoaded()
+    {
+        timeLine.GroupIndent = 35;
+        timeLine.ShowLabel = false;
+        MemoryStream stream = new MemoryStream();
+        timeLine.SaveLayoutFile(stream);
+
+        timeLine.GroupIndent = 20;
+        timeLine.ShowLabel = true;
+        stream.Position = 0;
+        timeLine.LoadLayoutFile(stream);
+
+        Assert.Equal(35, timeLine.GroupIndent);
+        Assert.False(timeLine.ShowLabel);
+        Assert.Equal(1, timeLine.Groups.Count);
+    }
+}
