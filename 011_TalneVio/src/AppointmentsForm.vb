@@ -284,6 +284,32 @@ Public Class AppointmentsForm
         ComboBox.FillComboboxWithSql(cboPriorities, sql)
     End Sub
  
+    ''' <summary>
+    ''' The values are TimeSpans, which the save writes into the reminder interval. The
+    ''' appointment's own interval is selected, and added to the list when it is not one of its
+    ''' entries, so a save always finds a selected item.
+    ''' </summary>
+    Private Sub PopulateReminderCombo()
+        Dim interval As TimeSpan = mAppointment.Reminder.ReminderInterval
+        cboReminder.Items.Clear()
+        cboReminder.Items.Add("0 minutes", New TimeSpan(0, 0, 0))
+        cboReminder.Items.Add("5 minutes", New TimeSpan(0, 5, 0))
+        cboReminder.Items.Add("10 minutes", New TimeSpan(0, 10, 0))
+        cboReminder.Items.Add("15 minutes", New TimeSpan(0, 15, 0))
+        cboReminder.Items.Add("30 minutes", New TimeSpan(0, 30, 0))
+        cboReminder.Items.Add("1 hour", New TimeSpan(1, 0, 0))
+        cboReminder.Items.Add("2 hours", New TimeSpan(2, 0, 0))
+        cboReminder.Items.Add("4 hours", New TimeSpan(4, 0, 0))
+        cboReminder.Items.Add("8 hours", New TimeSpan(8, 0, 0))
+        cboReminder.Items.Add("1 day", New TimeSpan(1, 0, 0, 0))
+        cboReminder.Items.Add("2 days", New TimeSpan(2, 0, 0, 0))
+        cboReminder.Items.Add("1 week", New TimeSpan(7, 0, 0, 0))
+        cboReminder.SelectedValue = interval
+        If cboReminder.SelectedItem Is Nothing Then
+            cboReminder.SelectedItem = cboReminder.Items.Add(CInt(interval.TotalMinutes) & " minutes", interval)
+        End If
+    End Sub
+
     Private Sub PopulateOwnersCombo()
         Dim sql As String
         ' This SELECT has no FROM, so it yields exactly one row.

@@ -17,6 +17,336 @@ Partial Public Class FullCalculatorView
         txt.BackColor = Color.White
     End Sub
 
+    Private Sub SetDisabled(ByVal txt As Object)
+        txt.ReadOnly = True
+        txt.BackColor = Color.Gainsboro
+    End Sub
+
+#Region " Initialize "
+    ''' <summary>
+    ''' Handlers and the amortization list are set up before loading, so the stored values flow
+    ''' through every section's calculations. Loading fires ActivatePropertyFinancialSave, so the
+    ''' save mark is cleared afterwards.
+    ''' </summary>
+    Private Sub LoadCalcs()
+        InitializeFinancialCalculations()
+        LoadPropertyFinancial()
+        chkPropertyFinancialMarkToSave.Checked = False
+    End Sub
+
+    Private Sub SetupAmortDropdown()
+        cmbAmortization.SelectedValue = Nothing
+        cmbAmortization.DataSource = ([Global].Functions.Data.GetDataTableFromCommaSeparatedString("12,60,120,240,300,I/O", ",", "Value", "Display"))
+        cmbAmortization.ValueMember = "Value"
+        cmbAmortization.DisplayMember = "Display"
+        cmbAmortization.maxlength = 3
+        cmbAmortization.TextAlignment = Janus.Windows.EditControls.TextAlignment.Far
+    End Sub
+
+    ''' <summary>
+    ''' The income and expense, value and loan, and ROI sections are joined as in the NOI,
+    ''' value-loan and cash-on-cash calculators; the ROI DATA handlers carry price, loan amount,
+    ''' NOI and P&amp;I into the ROI section.
+    ''' </summary>
+    Private Sub InitializeFinancialCalculations()
+        SetupAmortDropdown()
+        ' NOI
+        AddHandler txtRentalIncome.ValueChanged, AddressOf CalculateVacancyDollars
+        AddHandler txtOtherIncome.ValueChanged, AddressOf CalculateVacancyDollars
+        AddHandler txtVacancyPercent.ValueChanged, AddressOf CalculateVacancyDollars
+        AddHandler txtVacancyDollars.ValueChanged, AddressOf CalculateVacancyPercent
+        AddHandler txtEffectiveGrossIncome.ValueChanged, AddressOf txtEffectiveGrossIncome_ValueChanged
+        AddHandler txtManagementExpensePercent.ValueChanged, AddressOf CalculateManagementExpenseDollars
+        AddHandler txtManagementExpenseDollars.ValueChanged, AddressOf txtManagementExpenseDollars_ValueChanged
+        AddHandler txtOtherExpenses.ValueChanged, AddressOf CalculateTotalExpenses
+        AddHandler txtReplacementReserve.ValueChanged, AddressOf CalculateTotalExpenses
+        AddHandler txtTotalReserveAndExpenses.ValueChanged, AddressOf txtTotalReserveAndExpenses_ValueChanged
+        ' Value and loan
+        AddHandler txtNOIBeforeRR.ValueChanged, AddressOf txtNOIBeforeRR_ValueChanged
+        AddHandler txtNOIAfterRR.ValueChanged, AddressOf CalculateDSCR
+        AddHandler optPrice.CheckedChanged, AddressOf optPrice_CheckedChanged
+        AddHandler optCapRate.CheckedChanged, AddressOf optPrice_CheckedChanged
+        AddHandler optLoanAmount.CheckedChanged, AddressOf optLoanAmount_CheckedChanged
+        AddHandler optLTV.CheckedChanged, AddressOf optLoanAmount_CheckedChanged
+        AddHandler txtLoanAmount.ValueChanged, AddressOf txtLoanAmount_ValueChanged
+        AddHandler cmbAmortization.TextChanged, AddressOf CalculatePI
+        AddHandler txtInterestRate.ValueChanged, AddressOf CalculatePI
+        AddHandler txtPrice.ValueChanged, AddressOf CalculateCAPRate
+        AddHandler txtCapRate.ValueChanged, AddressOf CalculatePrice
+        AddHandler txtLTV.ValueChanged, AddressOf CalculateLoanAmount
+        ' ROI
+        AddHandler txtROIPurchasePrice.ValueChanged, AddressOf CalculateClosingCostDollars
+        AddHandler txtROIClosingCostPercent.ValueChanged, AddressOf CalculateClosingCostDollars
+        AddHandler txtROIClosingCostDollars.ValueChanged, AddressOf CalculateClosingCostPercent
+        AddHandler txtROILoanAmount.ValueChanged, AddressOf CalculateCashInvestment
+        AddHandler txtROITotalCost.ValueChanged, AddressOf CalculateCashInvestment
+        AddHandler txtROINOI.ValueChanged, AddressOf CalculateNetCashReturn
+        AddHandler txtROIMonthlyPI.ValueChanged, AddressOf txtROIMonthlyPI_ValueChanged
+        AddHandler txtROIAnnualPI.ValueChanged, AddressOf txtROIAnnualPI_ValueChanged
+        AddHandler txtROINetCashReturnYear1.ValueChanged, AddressOf CalculateTotalCashReturn
+        AddHandler txtROIPrincipalReduction.ValueChanged, AddressOf CalculateTotalCashReturn
+        AddHandler cmbAmortization.TextChanged, AddressOf CalculatePrincipalReduction
+        AddHandler txtInterestRate.ValueChanged, AddressOf CalculatePrincipalReduction
+        ' ROI DATA
+        AddHandler txtPrice.ValueChanged, AddressOf txtPrice_ValueChanged
+        AddHandler txtLoanAmount.ValueChanged, AddressOf txtLoanAmount_ValueChanged2
+        AddHandler txtNOIAfterRR.ValueChanged, AddressOf txtNOIAfterRR_ValueChanged
+        AddHandler txtAnnualPI.ValueChanged, AddressOf txtAnnualPI_ValueChanged
+        ' Set after the handlers are attached, so cap rate and LTV are the inputs by default.
+        optCapRate.Checked = True
+        optLTV.Checked = True
+    End Sub
+#End Region
+
+#Region " NOI Logic "
+    ''' <summary>
+    ''' Each calculation skips the field with focus and writes only a changed value, so linked
+    ''' fields neither overwrite a typed figure nor update each other without end.
+    ''' </summary>
+    Private Sub CalculateVacancyDollars(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtVacancyDollars = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateVacancyDollars(CStr(txtVacancyPercent.Value), CStr(txtRentalIncome.Value), CStr(txtOtherIncome.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtVacancyDollars.Value) <> Val(strValue) Then
+                txtVacancyDollars.Value = Val(strValue)
+            End If
+        End If
+        CalculateEffectiveGrossIncome(sender, e)
+    End Sub
+
+    Private Sub CalculateVacancyPercent(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtVacancyPercent = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateVacancyPercent(CStr(txtVacancyDollars.Value), CStr(txtRentalIncome.Value), CStr(txtOtherIncome.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtVacancyPercent.Value) <> Val(strValue) Then
+                txtVacancyPercent.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A zero result leaves effective gross income open for a typed figure; a computed one locks
+    ''' it, which FillPropertyFinancialObject stores as "CALCULATED".
+    ''' </summary>
+    Private Sub CalculateEffectiveGrossIncome(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtEffectiveGrossIncome = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateEffectiveGrossIncome(CStr(txtVacancyDollars.Value), CStr(txtRentalIncome.Value), CStr(txtOtherIncome.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtEffectiveGrossIncome.Value) <> Val(strValue) Then
+                If Val(strValue) = 0 Then
+                    SetEnabled(txtEffectiveGrossIncome)
+                Else
+                    SetDisabled(txtEffectiveGrossIncome)
+                End If
+                txtEffectiveGrossIncome.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateManagementExpenseDollars(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtManagementExpenseDollars = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateManagementExpenseDollars(CStr(txtManagementExpensePercent.Value), CStr(txtEffectiveGrossIncome.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtManagementExpenseDollars.Value) <> Val(strValue) Then
+                txtManagementExpenseDollars.Value = Val(strValue)
+            End If
+        End If
+        CalculateNOI(sender, e)
+    End Sub
+
+    Private Sub CalculateManagementExpensePercent(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtManagementExpensePercent = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateManagementExpensePercent(CStr(txtManagementExpenseDollars.Value), CStr(txtEffectiveGrossIncome.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtManagementExpensePercent.Value) <> Val(strValue) Then
+                txtManagementExpensePercent.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub txtManagementExpenseDollars_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateManagementExpensePercent(sender, e)
+        CalculateTotalExpenses(sender, e)
+    End Sub
+
+    Private Sub CalculateTotalExpenses(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtTotalReserveAndExpenses = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateTotalExpenses(CStr(txtManagementExpenseDollars.Value), CStr(txtOtherExpenses.Value), CStr(txtReplacementReserve.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtTotalReserveAndExpenses.Value) <> Val(strValue) Then
+                If Val(strValue) = 0 Then
+                    SetEnabled(txtTotalReserveAndExpenses)
+                Else
+                    SetDisabled(txtTotalReserveAndExpenses)
+                End If
+                txtTotalReserveAndExpenses.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateNOIWithRR(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtNOIAfterRR = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateNOIwithRR(CStr(txtEffectiveGrossIncome.Value), CStr(txtTotalReserveAndExpenses.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtNOIAfterRR.Value) <> Val(strValue) Then
+                txtNOIAfterRR.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateNOIWithoutRR(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtNOIBeforeRR = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateNOIwithoutRR(CStr(txtEffectiveGrossIncome.Value), CStr(txtTotalReserveAndExpenses.Value), CStr(txtReplacementReserve.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtNOIBeforeRR.Value) <> Val(strValue) Then
+                txtNOIBeforeRR.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateNOI(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateNOIWithRR(sender, e)
+        CalculateNOIWithoutRR(sender, e)
+    End Sub
+#End Region
+
+#Region " Value-Loan Logic "
+    ''' <summary>
+    ''' Only one of cap rate or price is derived, depending on the checked option. A price change
+    ''' then reaches LTV or loan amount, and from there P&amp;I.
+    ''' </summary>
+    Private Sub txtNOIBeforeRR_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateCAPRate(sender, e)
+        CalculatePrice(sender, e)
+        CalculateDSCR(sender, e)
+    End Sub
+
+    Private Sub CalculatePI(ByVal sender As Object, ByVal e As System.EventArgs)
+        CalculateMonthlyPI(sender, e)
+        CalculateAnnualPI(sender, e)
+        CalculateDSCR(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Coverage is shown before and after replacement reserves, each from its own NOI figure.
+    ''' </summary>
+    Private Sub CalculateDSCR(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim strValue As String
+        If GetActiveControl(Me) Is txtDSCRBeforeRR = False Then
+            strValue = SRBLFinancialCalculations.CalculateDSCRfromValues(CStr(txtMonthlyPI.Value), CStr(txtNOIBeforeRR.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtDSCRBeforeRR.Value) <> Val(strValue) Then
+                txtDSCRBeforeRR.Value = Val(strValue)
+            End If
+        End If
+        If GetActiveControl(Me) Is txtDSCRAfterRR = False Then
+            strValue = SRBLFinancialCalculations.CalculateDSCRfromValues(CStr(txtMonthlyPI.Value), CStr(txtNOIAfterRR.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtDSCRAfterRR.Value) <> Val(strValue) Then
+                txtDSCRAfterRR.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateMonthlyPI(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtMonthlyPI = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateMonthlyPandI(CStr(txtInterestRate.Value), cmbAmortization.Text, CStr(txtLoanAmount.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtMonthlyPI.Value) <> Val(strValue) Then
+                txtMonthlyPI.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateAnnualPI(ByVal sender As Object, ByVal e As System.EventArgs)
+        If GetActiveControl(Me) Is txtAnnualPI = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateAnnualPandI(CStr(txtMonthlyPI.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtAnnualPI.Value) <> Val(strValue) Then
+                txtAnnualPI.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Cap rate is derived only when price is the input.
+    ''' </summary>
+    Private Sub CalculateCAPRate(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optCapRate.Checked = False And GetActiveControl(Me) Is txtCapRate = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateCapRate(CStr(txtPrice.Value), CStr(txtNOIBeforeRR.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtCapRate.Value) <> Val(strValue) Then
+                txtCapRate.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Price is derived only when cap rate is the input; the loan side follows the price either
+    ''' way.
+    ''' </summary>
+    Private Sub CalculatePrice(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optPrice.Checked = False And GetActiveControl(Me) Is txtPrice = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateValuePrice(CStr(txtCapRate.Value), CStr(txtNOIBeforeRR.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtPrice.Value) <> Val(strValue) Then
+                txtPrice.Value = Val(strValue)
+            End If
+        End If
+        CalculateLTV(sender, e)
+        CalculateLoanAmount(sender, e)
+    End Sub
+
+    Private Sub CalculateLoanAmount(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optLoanAmount.Checked = False And GetActiveControl(Me) Is txtLoanAmount = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateLoanAmount(CStr(txtLTV.Value), CStr(txtPrice.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtLoanAmount.Value) <> Val(strValue) Then
+                txtLoanAmount.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    Private Sub CalculateLTV(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optLTV.Checked = False And GetActiveControl(Me) Is txtLTV = False Then
+            Dim strValue As String
+            strValue = SRBLFinancialCalculations.CalculateLTV(CStr(txtLoanAmount.Value), CStr(txtPrice.Value))
+            strValue = GetOnlyNumbersAndDecimal(strValue)
+            If Val(txtLTV.Value) <> Val(strValue) Then
+                txtLTV.Value = Val(strValue)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shared by both options; only the checked one's field is editable.
+    ''' </summary>
+    Private Sub optPrice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If optPrice.Checked = True Then
+            SetEnabled(txtPrice)
+            SetDisabled(txtCapRate)
+            CalculateCAPRate(sender, e)
+        ElseIf optCapRate.Checked = True Then
+            SetEnabled(txtCapRate)
+            SetDisabled(txtPrice)
+            CalculatePrice(sender, e)
+        End If
+    End Sub
+#End Region
+
 #Region " OptLoanAmount-LTV Logic "
     ''' <summary>
     ''' Only one of loan amount and LTV is editable at a time. The checked option's field is opened
@@ -346,6 +676,89 @@ Partial Public Class FullCalculatorView
             propfin.PropertyFinancialsWhoModifiedUserLogin_FK = CurrentUserID
         End If
     End Sub
+#End Region
+
+#Region "Load & Save PropertyFinancial"
+    ''' <summary>
+    ''' Restores the three sections from propfin. Where a figure was stored as "CALCULATED" its
+    ''' parts are restored and the handlers rebuild it; the option is checked before its field is
+    ''' filled, so the field is editable when the value arrives.
+    ''' </summary>
+    Private Sub FillPropertyFinancialForm()
+        If propfin.PropertyFinancialsEffectiveGrossIncome = "CALCULATED" Then
+            txtRentalIncome.Text = propfin.PropertyFinancialsRentalIncome
+            txtOtherIncome.Text = propfin.PropertyFinancialsOtherIncome
+            txtVacancyPercent.Text = propfin.PropertyFinancialsVacancyPercent
+            txtVacancyDollars.Text = propfin.PropertyFinancialsVacancyDollars
+        Else
+            txtEffectiveGrossIncome.Text = propfin.PropertyFinancialsEffectiveGrossIncome
+        End If
+        If propfin.PropertyFinancialsTotalExpenses = "CALCULATED" Then
+            txtManagementExpensePercent.Text = propfin.PropertyFinancialsManagementExpensePercent
+            txtManagementExpenseDollars.Text = propfin.PropertyFinancialsManagementExpenseDollars
+            txtOtherExpenses.Text = propfin.PropertyFinancialsOtherExpenses
+            txtReplacementReserve.Text = propfin.PropertyFinancialsReserveExpenses
+        Else
+            txtTotalReserveAndExpenses.Text = propfin.PropertyFinancialsTotalExpenses
+        End If
+        txtNOIAfterRR.Text = propfin.PropertyFinancialsNOIAfterRR
+        txtNOIBeforeRR.Text = propfin.PropertyFinancialsNOIBeforeRR
+
+        If propfin.PropertyFinancialsPurchasePrice = "CALCULATED" Then
+            optCapRate.Checked = True
+            txtCapRate.Text = propfin.PropertyFinancialsCapRate
+        ElseIf propfin.PropertyFinancialsCapRate = "CALCULATED" Then
+            optPrice.Checked = True
+            txtPrice.Text = propfin.PropertyFinancialsPurchasePrice
+        End If
+        If propfin.PropertyFinancialsLoanAmount = "CALCULATED" Then
+            optLTV.Checked = True
+            txtLTV.Text = propfin.PropertyFinancialsLTV
+        ElseIf propfin.PropertyFinancialsLTV = "CALCULATED" Then
+            optLoanAmount.Checked = True
+            txtLoanAmount.Text = propfin.PropertyFinancialsLoanAmount
+        End If
+        txtTerm.Text = propfin.PropertyFinancialsTerm
+        ' "0" is how FillPropertyFinancialObject stores "I/O".
+        If propfin.PropertyFinancialsAmort = "0" Then
+            cmbAmortization.Text = "I/O"
+        Else
+            cmbAmortization.Text = propfin.PropertyFinancialsAmort
+        End If
+        txtInterestRate.Text = propfin.PropertyFinancialsInterestRate
+
+        ' The stored ROI inputs come last, after the ROI DATA handlers have copied the figures
+        ' above into the ROI section.
+        txtROIPurchasePrice.Text = propfin.PropertyFinancialsROI_PurchasePrice
+        txtROIClosingCostPercent.Text = propfin.PropertyFinancialsROI_ClosingCostPercent
+        txtROIClosingCostDollars.Text = propfin.PropertyFinancialsROI_ClosingCostDollars
+        txtROILoanAmount.Text = propfin.PropertyFinancialsROI_LoanAmount
+        txtROINOI.Text = propfin.PropertyFinancialsROI_NOI
+        txtROIMonthlyPI.Text = propfin.PropertyFinancialsROI_MonthlyPI
+    End Sub
+
+    ''' <summary>
+    ''' One record is kept per user for the full calculator.
+    ''' </summary>
+    Private Function LoadPropertyFinancial() As Boolean
+        Dim bl As New SRBLPropertyFinancial
+        propfin = bl.GetPropertyFinancial(ZallaLix.SYSATRAPropertyFinancial.eCalculatorType.eFull, CurrentUserID)
+        FillPropertyFinancialForm()
+        bl = Nothing
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Called from Dispose while the controls still exist. propfin is Nothing when loading never
+    ''' ran to the end, and then there is nothing to save.
+    ''' </summary>
+    Private Function SavePropertyFinancial() As Boolean
+        If propfin Is Nothing Then Return False
+        Dim bl As New SRBLPropertyFinancial
+        FillPropertyFinancialObject()
+        bl.SavePropertyFinancial(propfin)
+        bl = Nothing
+    End Function
 #End Region
 
 #Region "Clear"
