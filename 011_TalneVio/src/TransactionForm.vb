@@ -99,9 +99,14 @@ Partial Public Class TransactionForm
     End Sub
 
     Private Shared Function GetDealTypeName(ByVal deal As ZallaLix.clsDeal) As String
-        If TypeOf deal Is ZallaLix.clsDealBrokerage Then Return "Brokerage"
-        If TypeOf deal Is ZallaLix.clsDealFinancing Then Return "Financing"
-        If TypeOf deal Is ZallaLix.clsDealLeasing Then Return "Leasing"
+        Select Case CInt(Val(deal.DealType_FK & ""))
+            Case FenriLio.Enums.eDealTypes.eBrokerageDeal
+                Return "Brokerage"
+            Case FenriLio.Enums.eDealTypes.eFinancingDeal
+                Return "Financing"
+            Case FenriLio.Enums.eDealTypes.eLeasingDeal
+                Return "Leasing"
+        End Select
         Return ""
     End Function
 #End Region
