@@ -153,7 +153,8 @@ Partial Public Class TransactionForm
         Dim found As Boolean
         Dim f As TransactionForm
 
-        If deal Is Nothing Then Return False
+        ' GetDeal hands back an empty deal (no DealUC) when the code is not found.
+        If deal Is Nothing OrElse Val(deal.DealUC & "") = 0 Then Return False
         If deal.DealRelatedContactCollection Is Nothing Then deal.DealRelatedContactCollection = New ZallaLix.clsDealRelatedContactCollection
         For Each contactuc As Long In ContactUCs
             found = False
@@ -175,7 +176,7 @@ Partial Public Class TransactionForm
 
 #Region "Save and close"
     Private Function SaveTransaction() As Boolean
-        If mDeal Is Nothing Then Return False
+        If mDeal Is Nothing OrElse Val(mDeal.DealUC & "") = 0 Then Return False
         mDeal.DealName = txtDealName.Text
         If objDeal.SaveDeal(mDeal) = 0 Then Return False
         If chkPropertyFinancialMarkToSave.Checked And Not mPropFin Is Nothing Then
