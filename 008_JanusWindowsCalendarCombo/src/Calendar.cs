@@ -637,7 +637,7 @@ namespace Janus.Windows.CalendarCombo
 			    ControlStyle CS = new ControlStyle (null);
 			    CS.ControlColor = this.BackColor;
 			    PaintHelper.DrawBorder(g, CS, ClientRectangle, this.ResolveDropDownBorderStyle ());
-			    CS.Dispose ();
+			    CS.DisposeResources ();
 			    CS = null;
 			}
         }
@@ -689,9 +689,9 @@ namespace Janus.Windows.CalendarCombo
 
 		internal void PopulateVisualStylesProperties()
 		{
-			HeaderFormatStyle.PopulateVisualStylesProperties(VisualStyle);
-			SelectedFormatStyle.PopulateVisualStylesProperties(VisualStyle);
-			TrailingFormatStyle.PopulateVisualStylesProperties(VisualStyle);
+			HeaderFormatStyle.ApplyVisualStyle(VisualStyle);
+			SelectedFormatStyle.ApplyVisualStyle(VisualStyle);
+			TrailingFormatStyle.ApplyVisualStyle(VisualStyle);
 		}
 
         void SetMouseOverShape(MonthLayout newShape)
@@ -774,7 +774,7 @@ namespace Janus.Windows.CalendarCombo
 
 				CalendarBackgroundStyle bSAux = CalendarBackgroundStyle.CreateEffective(monthBackgroundStyle);
 				CalendarFormatStyle hSAux = CalendarFormatStyle.CreateWithResolvedBlend(headerFormatStyle);
-				graphics.FillRectangle (bSAux.BackgroundBrush (ClientRectangle, 255), e.ClipRectangle);
+				graphics.FillRectangle (bSAux.GetBrush (ClientRectangle, 255), e.ClipRectangle);
 
 				// A grid of zero rows or columns draws only the background.
 				if (columns == 0 || rows == 0) // Nothing to draw!
@@ -846,7 +846,7 @@ namespace Janus.Windows.CalendarCombo
 								Rectangle columnsRect2;
 								columnsRect2 = shape.Bounds;
 								columnsRect2.Height +=1;
-								System.Drawing.Brush columnsBrush = HeaderFormatStyle.BackgroundBrush(columnsRect2);
+								System.Drawing.Brush columnsBrush = HeaderFormatStyle.GetBackgroundBrush(columnsRect2);
 								columnsRect2.Height -= 1;
 
 								if(columns>1)
@@ -857,7 +857,7 @@ namespace Janus.Windows.CalendarCombo
 								}
 
 								graphics.FillRectangle (columnsBrush, columnsRect2);
-								HeaderFormatStyle.Dispose();
+								HeaderFormatStyle.DisposeResources();
 							}
 						}
 						else
@@ -930,8 +930,8 @@ namespace Janus.Windows.CalendarCombo
 				// dropDownVisualStyle and transparentBrush are recreated on each paint and
 				// released here, so the next paint starts fresh.
 				FreeMappingResources ();
-				bSAux.Dispose();
-				hSAux.Dispose();
+				bSAux.DisposeBrush();
+				hSAux.DisposeResources();
 			}
 			catch(Exception exception)
 			{
@@ -942,7 +942,7 @@ namespace Janus.Windows.CalendarCombo
 		private Brush RenderDayShapeBackgroundBrush(MonthLayout shape, Rectangle rectangle, CalendarBackgroundStyle bSAux)
 		{
 			rectangle.Inflate (1, 0);
-			return bSAux.BackgroundBrush (rectangle, 255);
+			return bSAux.GetBrush (rectangle, 255);
 		}
 
 		private void FreeMappingResources()
@@ -1128,7 +1128,7 @@ namespace Janus.Windows.CalendarCombo
 				rectangle.Height = rectangle.Height - 1;
 
 				graphics.DrawLine(this.customPen, rectangle.Left, rectangle.Bottom, rectangle.Right, rectangle.Bottom);
-                graphics.FillRectangle(headerFS.BackgroundBrush(rectangle), rectangle);
+                graphics.FillRectangle(headerFS.GetBackgroundBrush(rectangle), rectangle);
 
                 RectangleF rrect = rectangle;
 				graphics.DrawString(this.daysOfTheWeek[i], customFont, this.customBrush, rrect, format);
@@ -1276,9 +1276,9 @@ namespace Janus.Windows.CalendarCombo
 			}
 
 			// Disposing custom fonts
-			selectedMonthFS.Dispose();
-			globalMonthFS.Dispose();
-            trailingMonthFS.Dispose();
+			selectedMonthFS.DisposeResources();
+			globalMonthFS.DisposeResources();
+            trailingMonthFS.DisposeResources();
 
             this.customPen.Dispose();
             this.customPen = null;
@@ -1417,8 +1417,8 @@ namespace Janus.Windows.CalendarCombo
             CS.ControlColor = monthFS.BackColor;
             CS.ButtonAppearance = this.headerAppearance;
 
-            CS.DrawButton(g, r, (day == this.mouseOverShape), false, monthFS.BackgroundBrush(r), null);
-            CS.Dispose();
+            CS.DrawButton(g, r, (day == this.mouseOverShape), false, monthFS.GetBackgroundBrush(r), null);
+            CS.DisposeResources();
             CS = null;
         }
 

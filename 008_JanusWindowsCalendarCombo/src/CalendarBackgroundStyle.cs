@@ -160,7 +160,7 @@ namespace Janus.Windows.CalendarCombo
 			{ return this; }
 			// An empty, non-predefined format changes nothing, so this instance is returned
 			// without a copy.
-			if ((format.PredefinedStyle == PredefinedStyle.None) && (format.IsEmpty))
+			if ((format.StyleKind == PredefinedStyle.None) && (format.IsEmpty))
 			{ return this; }
 			// Properties still at their unset values (opacity 1, blend -1, empty colours and mode)
 			// do not override; only set values replace those of the copy.

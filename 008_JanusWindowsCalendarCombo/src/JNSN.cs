@@ -108,7 +108,7 @@ namespace Janus.Windows.CalendarCombo
 					Rectangle r = this.m_Rect;
 					if (inflateBorder)
 						r.Inflate(1, 1);
-					style.Draw(g, r, dontRedraw, paintRight, rightAligned);
+					style.DrawButton(g, r, dontRedraw, paintRight, rightAligned);
 					// A highlighted button takes the style's highlight pen for its border;
 					// otherwise the caller's pen is used.
 					if (dontRedraw || paintRight)
@@ -118,7 +118,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				else
 				{
-					style.Draw(g, this.m_Rect, m_IsSelected, m_IsPressed, rightAligned);
+					style.DrawButton(g, this.m_Rect, m_IsSelected, m_IsPressed, rightAligned);
 				}
 			}
 
@@ -131,13 +131,13 @@ namespace Janus.Windows.CalendarCombo
 				if (FixedHeight != 0)
 					r.Height = FixedHeight;
 
-				style.Draw(g, r, arrowDirection, m_IsPressed, m_IsSelected, buttonEnabled);
+				style.DrawArrow(g, r, arrowDirection, m_IsPressed, m_IsSelected, buttonEnabled);
 			}
 		}
 
 		public void Draw(Graphics g, string sName, Font fName, ControlStyle style, bool rightToLeft)
 		{
-			Rectangle rect = style.Draw(g, m_Rect, m_IsSelected, m_IsPressed, false);
+			Rectangle rect = style.DrawButton(g, m_Rect, m_IsSelected, m_IsPressed, false);
 			StringFormat sf = new StringFormat();
 			sf.Alignment = StringAlignment.Center;
 			sf.LineAlignment = StringAlignment.Center;
