@@ -495,19 +495,19 @@ namespace Janus.Windows.Schedule
             if (this.view != ScheduleView.DayView)
             {
                 int num = 0;
-                int day_of_week = this.GetDayIndex(dateTime.DayOfWeek);
+                // Day numbers here run from 1 (Sunday) to 7 (Saturday), as num = 2 for Monday below.
+                int day_of_week = (int)dateTime.DayOfWeek + 1;
                 // For a Sunday-based week in week view, or with a compressed weekend, this also
                 // sets actualFirstDayOfWeek to Monday as a side effect, and the start index
                 // becomes 2.
                 if ((this.compressWeekEnds || this.view == ScheduleView.WeekView) && this.view != ScheduleView.DayView && this.firstDayOfWeek == ScheduleDayOfWeek.Sunday)
                 {
                     this.actualFirstDayOfWeek = ScheduleDayOfWeek.Monday;
-                    day_of_week = this.GetDayIndex(dateTime.DayOfWeek);
                     num = 2;
                 }
                 else
                 {
-                    num = this.GetDay(this.firstDayOfWeek);
+                    num = this.GetDay(this.firstDayOfWeek) + 1;
                 }
                 int num2 = 7;
                 if (day_of_week > num)

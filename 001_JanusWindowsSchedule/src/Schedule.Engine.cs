@@ -136,12 +136,12 @@ namespace Janus.Windows.Schedule
 		#endregion
 
 		#region dates and navigation
-		/// The Schedule's date for a requested date: the first day of the week in week view, the
-		/// date itself otherwise.
+		/// The Schedule's date for a requested date: the first day of the week in week view (as the
+		/// week layout takes it, GetFirstDayOfWeek), the date itself otherwise.
 		private DateTime GetCurrentDate(DateTime date)
 		{
 			if (this.view == ScheduleView.WeekView)
-				return this.WeekStart(date);
+				return this.GetFirstDayOfWeek(date.Date);
 			return date.Date;
 		}
 

@@ -58,7 +58,7 @@ namespace Janus.Windows.Schedule
 			else if (this.view == ScheduleView.DayView)
 				this.PaintSimpleDays(g, area, this.currentDate.Date, 1);
 			else
-				this.PaintSimpleDays(g, area, this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.WeekStart(this.currentDate), this.view == ScheduleView.WorkWeek ? 5 : 7);
+				this.PaintSimpleDays(g, area, this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.GetFirstDayOfWeek(this.currentDate), this.view == ScheduleView.WorkWeek ? 5 : 7);
 		}
 
 		private void PaintSimpleDays(Graphics g, Rectangle area, DateTime first, int days)

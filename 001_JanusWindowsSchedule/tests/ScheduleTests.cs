@@ -188,6 +188,18 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void WeekViewStartsOnTheMondayOfTheDatesWeek()
+        {
+            // 2024-03-13 is a Wednesday; the week view shows Monday 11 to Sunday 17.
+            schedule.FirstDayOfWeek = ScheduleDayOfWeek.Sunday;
+            schedule.View = ScheduleView.WeekView;
+            schedule.Date = Day(13);
+            Assert.Equal(Day(11), schedule.Date);
+            schedule.Date = Day(17);
+            Assert.Equal(Day(11), schedule.Date);
+        }
+
+        [Fact]
         public void DeletedOccurrenceBecomesAnException()
         {
             ScheduleAppointment master = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "Daily");
