@@ -1,0 +1,540 @@
+''' <summary>
+''' The record window of one property: its address, size and main contact, and its rent roll,
+''' expenses, other income, closing costs and replacement reserves. The rent roll, expense, income
+''' and closing-cost collections are shown as tables; RentRollForm, ExpenseForm, AddIncomeForm,
+''' ClosingCostsForm and ReplacementReservesForm edit copies of them and hand them back here. They
+''' are written to the property's collections only when the property is saved.
+''' </summary>
+Partial Public Class PropertyForm
+    Inherits SRCustomControls.SRForm
+
+#Region "Variables"
+    Dim mUniqueCode As Integer
+    Dim objProperty As SRBusinessLogic.SRBLProperty
+    ''' <summary>
+    ''' The loaded property. Only its main row and the financial, rent roll, expense, income and
+    ''' closing-cost parts are loaded, so a save writes only those.
+    ''' </summary>
+    Public prop As ZallaLix.clsProperty
+    Dim DataLoading As Boolean
+    ''' <summary>
+    ''' Contact list shared with the rent roll's tenant column and import, refilled by
+    ''' RefreshAllContactCombos.
+    ''' </summary>
+    Public dtContacts As DataTable
+    Public rentrollcoldatatable As DataTable
+    Public ExpenseColDataTable As DataTable
+    Public AddIncomeColDataTable As DataTable
+    Public ClosingCostsColDataTable As DataTable
+    ''' <summary>
+    ''' Column captions of the three expense years (current, one and two years back); they are also
+    ''' the column names of ExpenseColDataTable.
+    ''' </summary>
+    Dim ExpColCurrent As String
+    Dim ExpColCurrent1 As String
+    Dim ExpColCurrent2 As String
+#End Region
+
+#Region "Constructor"
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        objProperty = New SRBusinessLogic.SRBLProperty
+    End Sub
+#End Region
+
+#Region "Properties"
+    ''' <summary>
+    ''' Read by MainForm.CheckIfOpen to find an open window of the same property.
+    ''' </summary>
+    Public ReadOnly Property UniqueCode() As Integer
+        Get
+            Return mUniqueCode
+        End Get
+    End Property
+#End Region
+
+#Region "Startup"
+    ''' <summary>
+    ''' Reuses an already open window for the same property instead of opening a second one.
+    ''' </summary>
+    Public Shared Sub OpenForm(ByVal PropertyUC As Long)
+        Dim f As PropertyForm
+
+        If TalneVioApp.MainForm.CheckIfOpen(CInt(PropertyUC), f, "PropertyForm") Then
+            If f.WindowState = FormWindowState.Minimized Then f.WindowState = FormWindowState.Normal
+            f.BringToFront()
+            f.Show()
+        Else
+            f = New PropertyForm
+            f.mUniqueCode = CInt(PropertyUC)
+            f.LoadProperty()
+            TalneVioApp.MainForm.AddToArray(f)
+            f.Show()
+        End If
+    End Sub
+
+    Private Sub LoadProperty()
+        DataLoading = True
+        prop = objProperty.GetPropertySimple(mUniqueCode)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eFinancials)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eRentRoll)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eExpense)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eIncome)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eClosingCosts)
+
+        RefreshAllContactCombos()
+        txtFileAsName.Text = prop.PropertyFileAsName & ""
+        txtStreetNumber.Text = prop.PropertyStreetNumber & ""
+        txtStreetName.Text = prop.PropertyStreetName & ""
+        txtCity.Text = prop.PropertyCity & ""
+        txtState.Text = prop.PropertyState & ""
+        txtZip.Text = prop.PropertyZip & ""
+        txtNumSqFt.Value = prop.PropertySqFeet & ""
+        txtNumUnits.Value = prop.PropertyNumberTotalUnits & ""
+        If Val(prop.PropertyMainContactABookUC_FK & "") <> 0 Then cmbMainContact.SetComboSelectionValue(prop.PropertyMainContactABookUC_FK)
+        Me.Text = "Property - " & txtFileAsName.Text
+
+        With prop.PropertyFinancial
+            txtAdditionalRentalIncome.Value = .PropertyFinancialsAdditionalRentalIncome & ""
+            txtOtherIncome.Value = .PropertyFinancialsOtherIncome & ""
+            txtROIClosingCostDollars.Value = .PropertyFinancialsROI_ClosingCostDollars & ""
+            txtReplacementReserve.Value = .PropertyFinancialsReserveExpenses & ""
+        End With
+
+        rentrollcoldatatable = RentRollToDataTable(prop.RentRollCollection)
+        ExpenseColDataTable = ExpensesToDataTable(prop.ExpensesCollection)
+        AddIncomeColDataTable = AddIncomeToDataTable(prop.AddIncomeCollection)
+        ClosingCostsColDataTable = ClosingCostsToDataTable(prop.ClosingCostsCollection)
+        gexRentRoll.DataSource = rentrollcoldatatable
+        gexExpenses.DataSource = ExpenseColDataTable
+        txtTotalRentRoll.Value = SumColumn(rentrollcoldatatable, "Annual Rent")
+        txtTotalRentalIncome.Value = Val(txtTotalRentRoll.Value & "") + Val(txtAdditionalRentalIncome.Value & "")
+        txtTotalCurrentExpenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent)
+        txtTotalCurrentMinus1Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent1)
+        txtTotalCurrentMinus2Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent2)
+
+        chkPropertyFinancialMarkToSave.Checked = False
+        DataLoading = False
+        cmdSave.Enabled = False
+    End Sub
+#End Region
+
+#Region "Collections to tables and back"
+    ''' <summary>
+    ''' The column names are the keys RentRollForm and RentRollImportForm use; the second column
+    ''' (index 1) holds the unit's own property code, which RentRollForm's link opens.
+    ''' </summary>
+    Private Function RentRollToDataTable(ByVal col As ZallaLix.clsRentRollCollection) As DataTable
+        Dim dt As New DataTable("RentRoll")
+        Dim rr As ZallaLix.clsRentRoll
+        Dim row As DataRow
+
+        dt.Columns.Add("Hidden_RentRollUC", GetType(String))
+        dt.Columns.Add("Hidden_RentRollPropertyUC_FK", GetType(String))
+        dt.Columns.Add("Unit No", GetType(String))
+        dt.Columns.Add("Unit Type", GetType(String))
+        dt.Columns.Add("Tenant", GetType(String))
+        dt.Columns.Add("Tenant Name", GetType(String))
+        dt.Columns.Add("# Sq Ft", GetType(Decimal))
+        dt.Columns.Add("Rooms", GetType(Decimal))
+        dt.Columns.Add("Bedrooms", GetType(Decimal))
+        dt.Columns.Add("Bathrooms", GetType(Decimal))
+        dt.Columns.Add("Start Date", GetType(Date))
+        dt.Columns.Add("End Date", GetType(Date))
+        dt.Columns.Add("Monthly Rent", GetType(Decimal))
+        dt.Columns.Add("Annual Rent", GetType(Decimal))
+        dt.Columns.Add("Annual Rent Per Sq Ft", GetType(Decimal))
+        dt.Columns.Add("CAM", GetType(Decimal))
+        dt.Columns.Add("Taxes", GetType(Decimal))
+        dt.Columns.Add("Insurance", GetType(Decimal))
+        dt.Columns.Add("Comments", GetType(String))
+        dt.Columns.Add("Percent Of Sq Ft", GetType(Decimal))
+        dt.Columns.Add(" ", GetType(String))
+        dt.Columns.Add("Hidden_SecurityDeposit", GetType(String))
+        dt.Columns.Add("Hidden_PropSpaceTypeUC_FK", GetType(String))
+        dt.Columns.Add("Hidden_Restricted", GetType(Boolean))
+        dt.Columns.Add("Hidden_MarkToSave", GetType(Boolean))
+
+        For Each rr In col
+            row = dt.NewRow
+            row("Hidden_RentRollUC") = rr.RentRollUC
+            row("Hidden_RentRollPropertyUC_FK") = rr.RentRollPropertyUC_FK
+            row("Unit No") = rr.RentRollUnitNumber
+            row("Unit Type") = rr.RentRollPropertyClassificationUC_FK
+            row("Tenant") = rr.RentRollTenantNameUC_FK
+            row("Tenant Name") = rr.RentRollTenantName
+            row("# Sq Ft") = ToCell(rr.RentRollSqFeet, False)
+            row("Rooms") = ToCell(rr.RentRollRooms, False)
+            row("Bedrooms") = ToCell(rr.RentRollBedrooms, False)
+            row("Bathrooms") = ToCell(rr.RentRollBathrooms, False)
+            row("Start Date") = ToCell(rr.RentRollStartDate, True)
+            row("End Date") = ToCell(rr.RentRollEndDate, True)
+            row("Monthly Rent") = ToCell(rr.RentRollMonthlyRent, False)
+            row("Annual Rent") = ToCell(rr.RentRollAnnualRent, False)
+            row("Annual Rent Per Sq Ft") = ToCell(rr.RentRollAnnualRentPSF, False)
+            row("CAM") = ToCell(rr.RentRollCAM, False)
+            row("Taxes") = ToCell(rr.RentRollTaxes, False)
+            row("Insurance") = ToCell(rr.RentRollInsurance, False)
+            row("Comments") = rr.RentRollComments
+            row("Percent Of Sq Ft") = ToCell(rr.RentRollPercentOfSqFt, False)
+            If Val(rr.RentRollPropertyUC_FK & "") > 0 Then row(" ") = "Open Unit"
+            row("Hidden_SecurityDeposit") = rr.RentRollSecurityDeposit
+            row("Hidden_PropSpaceTypeUC_FK") = rr.RentRollPropSpaceTypeUC_FK
+            row("Hidden_Restricted") = False
+            row("Hidden_MarkToSave") = False
+            dt.Rows.Add(row)
+        Next
+        dt.AcceptChanges()
+        Return dt
+    End Function
+
+    Private Function DataTableToRentRoll(ByVal dt As DataTable) As ZallaLix.clsRentRollCollection
+        Dim col As New ZallaLix.clsRentRollCollection
+        Dim rr As ZallaLix.clsRentRoll
+
+        For Each row As DataRow In dt.Rows
+            If row.RowState = DataRowState.Deleted OrElse IsBlankRow(row) Then Continue For
+            rr = New ZallaLix.clsRentRoll
+            rr.RentRollUC = row("Hidden_RentRollUC") & ""
+            rr.RentRollPropertyUC_FK = row("Hidden_RentRollPropertyUC_FK") & ""
+            rr.RentRollUnitNumber = row("Unit No") & ""
+            rr.RentRollPropertyClassificationUC_FK = row("Unit Type") & ""
+            rr.RentRollTenantNameUC_FK = row("Tenant") & ""
+            rr.RentRollTenantName = row("Tenant Name") & ""
+            rr.RentRollSqFeet = row("# Sq Ft") & ""
+            rr.RentRollRooms = row("Rooms") & ""
+            rr.RentRollBedrooms = row("Bedrooms") & ""
+            rr.RentRollBathrooms = row("Bathrooms") & ""
+            rr.RentRollStartDate = row("Start Date") & ""
+            rr.RentRollEndDate = row("End Date") & ""
+            rr.RentRollMonthlyRent = row("Monthly Rent") & ""
+            rr.RentRollAnnualRent = row("Annual Rent") & ""
+            rr.RentRollAnnualRentPSF = row("Annual Rent Per Sq Ft") & ""
+            rr.RentRollCAM = row("CAM") & ""
+            rr.RentRollTaxes = row("Taxes") & ""
+            rr.RentRollInsurance = row("Insurance") & ""
+            rr.RentRollComments = row("Comments") & ""
+            rr.RentRollPercentOfSqFt = row("Percent Of Sq Ft") & ""
+            rr.RentRollSecurityDeposit = row("Hidden_SecurityDeposit") & ""
+            rr.RentRollPropSpaceTypeUC_FK = row("Hidden_PropSpaceTypeUC_FK") & ""
+            rr.MarkToSave = (row("Hidden_MarkToSave") & "") = "True" OrElse row.RowState <> DataRowState.Unchanged
+            col.Add(rr)
+        Next
+        Return col
+    End Function
+
+    ''' <summary>
+    ''' One row per expense, one column per year under the year's caption. The captions come from
+    ''' the stored years, or the current year and the two before it when none is stored.
+    ''' </summary>
+    Private Function ExpensesToDataTable(ByVal col As ZallaLix.clsExpensesCollection) As DataTable
+        Dim dt As New DataTable("Expenses")
+        Dim ex As ZallaLix.clsExpenses
+        Dim row As DataRow
+
+        ExpColCurrent = CStr(Now.Year)
+        ExpColCurrent1 = CStr(Now.Year - 1)
+        ExpColCurrent2 = CStr(Now.Year - 2)
+        If col.Count > 0 AndAlso (col.Item(0).ExpensesYearCurr & "") <> "" Then
+            ExpColCurrent = col.Item(0).ExpensesYearCurr
+            ExpColCurrent1 = col.Item(0).ExpensesYearColB
+            ExpColCurrent2 = col.Item(0).ExpensesYearColA
+        End If
+
+        dt.Columns.Add("Hidden_ExpenseUC", GetType(String))
+        dt.Columns.Add("Hidden_ExpensePropertyUC_FK", GetType(String))
+        dt.Columns.Add("Expense", GetType(String))
+        dt.Columns.Add(ExpColCurrent2, GetType(Decimal))
+        dt.Columns.Add(ExpColCurrent1, GetType(Decimal))
+        dt.Columns.Add(ExpColCurrent, GetType(Decimal))
+        dt.Columns.Add("Comments", GetType(String))
+
+        For Each ex In col
+            row = dt.NewRow
+            row("Hidden_ExpenseUC") = ex.ExpensesUC
+            row("Hidden_ExpensePropertyUC_FK") = ex.ExpensesPropertyUC_FK
+            row("Expense") = ex.ExpensesName
+            row(ExpColCurrent2) = ToCell(ex.ExpensesAmountColA, False)
+            row(ExpColCurrent1) = ToCell(ex.ExpensesAmountColB, False)
+            row(ExpColCurrent) = ToCell(ex.ExpensesAmountCurr, False)
+            row("Comments") = ex.ExpensesComments
+            dt.Rows.Add(row)
+        Next
+        dt.AcceptChanges()
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Every row is written back. An expense keeps its yearly record codes only while its years
+    ''' are the ones it was loaded with; after a year was rolled they are stored anew.
+    ''' </summary>
+    Private Function DataTableToExpenses(ByVal dt As DataTable, ByVal old As ZallaLix.clsExpensesCollection) As ZallaLix.clsExpensesCollection
+        Dim col As New ZallaLix.clsExpensesCollection
+        Dim ex As ZallaLix.clsExpenses
+
+        For Each row As DataRow In dt.Rows
+            If row.RowState = DataRowState.Deleted OrElse IsBlankRow(row) Then Continue For
+            ex = New ZallaLix.clsExpenses
+            ex.ExpensesUC = row("Hidden_ExpenseUC") & ""
+            ex.ExpensesName = row("Expense") & ""
+            ex.ExpensesAmountColA = row(ExpColCurrent2) & ""
+            ex.ExpensesAmountColB = row(ExpColCurrent1) & ""
+            ex.ExpensesAmountCurr = row(ExpColCurrent) & ""
+            ex.ExpensesYearColA = ExpColCurrent2
+            ex.ExpensesYearColB = ExpColCurrent1
+            ex.ExpensesYearCurr = ExpColCurrent
+            ex.ExpensesComments = row("Comments") & ""
+            For Each o As ZallaLix.clsExpenses In old
+                If ex.ExpensesUC <> "" AndAlso o.ExpensesUC = ex.ExpensesUC AndAlso o.ExpensesYearCurr = ex.ExpensesYearCurr Then
+                    ex.ExpensesCurrUC = o.ExpensesCurrUC
+                    ex.ExpensesColAUC = o.ExpensesColAUC
+                    ex.ExpensesColBUC = o.ExpensesColBUC
+                End If
+            Next
+            ex.MarkToSave = True
+            col.Add(ex)
+        Next
+        Return col
+    End Function
+
+    Private Function AddIncomeToDataTable(ByVal col As ZallaLix.clsAddIncomeCollection) As DataTable
+        Dim dt As New DataTable("AddIncome")
+        Dim row As DataRow
+
+        dt.Columns.Add("Hidden_AddIncomeUC", GetType(String))
+        dt.Columns.Add("AddIncome", GetType(String))
+        dt.Columns.Add("Amount", GetType(Decimal))
+        dt.Columns.Add("Comments", GetType(String))
+        For Each ai As ZallaLix.clsAddIncome In col
+            row = dt.NewRow
+            row("Hidden_AddIncomeUC") = ai.AddIncomeUC
+            row("AddIncome") = ai.AddIncomeName
+            row("Amount") = ToCell(ai.AddIncomeAmount, False)
+            row("Comments") = ai.AddIncomeComments
+            dt.Rows.Add(row)
+        Next
+        dt.AcceptChanges()
+        Return dt
+    End Function
+
+    Private Function DataTableToAddIncome(ByVal dt As DataTable) As ZallaLix.clsAddIncomeCollection
+        Dim col As New ZallaLix.clsAddIncomeCollection
+        Dim ai As ZallaLix.clsAddIncome
+
+        For Each row As DataRow In dt.Rows
+            If row.RowState = DataRowState.Deleted OrElse IsBlankRow(row) Then Continue For
+            ai = New ZallaLix.clsAddIncome
+            ai.AddIncomeUC = row("Hidden_AddIncomeUC") & ""
+            ai.AddIncomeName = row("AddIncome") & ""
+            ai.AddIncomeAmount = row("Amount") & ""
+            ai.AddIncomeComments = row("Comments") & ""
+            ai.MarkToSave = True
+            col.Add(ai)
+        Next
+        Return col
+    End Function
+
+    Private Function ClosingCostsToDataTable(ByVal col As ZallaLix.clsClosingCostsCollection) As DataTable
+        Dim dt As New DataTable("ClosingCosts")
+        Dim row As DataRow
+
+        dt.Columns.Add("Hidden_ClosingCostsUC", GetType(String))
+        dt.Columns.Add("Description", GetType(String))
+        dt.Columns.Add("Amount", GetType(Decimal))
+        dt.Columns.Add("Comments", GetType(String))
+        For Each cc As ZallaLix.clsClosingCosts In col
+            row = dt.NewRow
+            row("Hidden_ClosingCostsUC") = cc.ClosingCostsUC
+            row("Description") = cc.ClosingCostsDescription
+            row("Amount") = ToCell(cc.ClosingCostsAmount, False)
+            row("Comments") = cc.ClosingCostsComments
+            dt.Rows.Add(row)
+        Next
+        dt.AcceptChanges()
+        Return dt
+    End Function
+
+    Private Function DataTableToClosingCosts(ByVal dt As DataTable) As ZallaLix.clsClosingCostsCollection
+        Dim col As New ZallaLix.clsClosingCostsCollection
+        Dim cc As ZallaLix.clsClosingCosts
+
+        For Each row As DataRow In dt.Rows
+            If row.RowState = DataRowState.Deleted OrElse IsBlankRow(row) Then Continue For
+            cc = New ZallaLix.clsClosingCosts
+            cc.ClosingCostsUC = row("Hidden_ClosingCostsUC") & ""
+            cc.ClosingCostsDescription = row("Description") & ""
+            cc.ClosingCostsAmount = row("Amount") & ""
+            cc.ClosingCostsComments = row("Comments") & ""
+            cc.MarkToSave = True
+            col.Add(cc)
+        Next
+        Return col
+    End Function
+
+    ''' <summary>
+    ''' A stored value as a cell of a typed column: blank or unreadable text is an empty cell.
+    ''' </summary>
+    Private Shared Function ToCell(ByVal value As String, ByVal asDate As Boolean) As Object
+        value = Trim(value & "")
+        If asDate Then
+            If IsDate(value) Then Return CDate(value)
+        ElseIf IsNumeric(value) Then
+            Return CDec(value)
+        End If
+        Return DBNull.Value
+    End Function
+
+    ''' <summary>
+    ''' The blank line the editing dialogs keep at the end of their tables is not an entry.
+    ''' </summary>
+    Private Shared Function IsBlankRow(ByVal row As DataRow) As Boolean
+        For Each c As DataColumn In row.Table.Columns
+            If c.DataType Is GetType(Boolean) Then Continue For
+            If (row(c) & "") <> "" Then Return False
+        Next
+        Return True
+    End Function
+
+    Private Shared Function SumColumn(ByVal dt As DataTable, ByVal column As String) As Decimal
+        Dim total As Decimal
+        If Not dt.Columns.Contains(column) Then Return 0
+        For Each row As DataRow In dt.Rows
+            If row.RowState <> DataRowState.Deleted Then total += CDec(Val(row(column) & ""))
+        Next
+        Return total
+    End Function
+#End Region
+
+#Region "Methods called by the financial dialogs"
+    ''' <summary>
+    ''' Refills dtContacts and the main contact combo after a contact was added or changed
+    ''' elsewhere (ContactForm, the rent roll and its import). The selected contact is kept.
+    ''' </summary>
+    Public Sub RefreshAllContactCombos()
+        Dim mABook As New SRBusinessLogic.SRBLAddressBook
+        Dim selected As String = cmbMainContact.GetComboSelectionValue()
+
+        dtContacts = mABook.GetContactsForUser(FenriLio.PublicVariables.IdsForAllContactsLists, ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, "Value", "tblAddressBook.ABookFileAs", "Display", "", "", "tblAddressBook.ABookFileAs", False, False, 0, 0, "", "")
+        cmbMainContact.FillComboboxWithDataTable(dtContacts.Copy, True, True)
+        If selected <> "" Then cmbMainContact.SetComboSelectionValue(selected)
+    End Sub
+
+    ''' <summary>
+    ''' Takes the expense year captions after ExpenseForm rolled a year; the table it hands back
+    ''' has its year columns under these captions.
+    ''' </summary>
+    Public Sub SaveExpenseYearInfo(ByVal ColCurrent As String, ByVal ColCurrent1 As String, ByVal ColCurrent2 As String, ByVal dt As DataTable)
+        ExpColCurrent = ColCurrent
+        ExpColCurrent1 = ColCurrent1
+        ExpColCurrent2 = ColCurrent2
+        ExpenseColDataTable = dt.Copy
+        gexExpenses.DataSource = ExpenseColDataTable
+        gexExpenses.Refetch()
+        cmdSave.Enabled = True
+    End Sub
+#End Region
+
+#Region "Save and close"
+    ''' <summary>
+    ''' Writes the fields and the edited tables to the property and saves it. ReloadForm False
+    ''' (a dialog still open over this window saves it) leaves the tables as they are; otherwise
+    ''' the property is read back, so new rows get their codes.
+    ''' </summary>
+    Public Function SaveProperty(Optional ByVal ReloadForm As Boolean = True) As Boolean
+        If prop Is Nothing Then Return False
+        gexRentRoll.UpdateData()
+        gexExpenses.UpdateData()
+
+        prop.PropertyFileAsName = txtFileAsName.Text
+        prop.PropertyStreetNumber = txtStreetNumber.Text
+        prop.PropertyStreetName = txtStreetName.Text
+        prop.PropertyCity = txtCity.Text
+        prop.PropertyState = txtState.Text
+        prop.PropertyZip = txtZip.Text
+        prop.PropertySqFeet = txtNumSqFt.Value & ""
+        prop.PropertyNumberTotalUnits = txtNumUnits.Value & ""
+        prop.PropertyMainContactABookUC_FK = cmbMainContact.GetComboSelectionValue()
+
+        With prop.PropertyFinancial
+            .PropertyFinancialsRentalIncome = txtTotalRentRoll.Value & ""
+            .PropertyFinancialsAdditionalRentalIncome = txtAdditionalRentalIncome.Value & ""
+            .PropertyFinancialsOtherIncome = txtOtherIncome.Value & ""
+            .PropertyFinancialsTotalExpenses = txtTotalCurrentExpenses.Value & ""
+            .PropertyFinancialsROI_ClosingCostDollars = txtROIClosingCostDollars.Value & ""
+            .PropertyFinancialsReserveExpenses = txtReplacementReserve.Value & ""
+            .MarkToSave = True
+        End With
+
+        prop.RentRollCollection = DataTableToRentRoll(rentrollcoldatatable)
+        prop.ExpensesCollection = DataTableToExpenses(ExpenseColDataTable, prop.ExpensesCollection)
+        prop.AddIncomeCollection = DataTableToAddIncome(AddIncomeColDataTable)
+        prop.ClosingCostsCollection = DataTableToClosingCosts(ClosingCostsColDataTable)
+
+        If Not objProperty.SaveProperty(prop) Then Return False
+        chkPropertyFinancialMarkToSave.Checked = False
+        cmdSave.Enabled = False
+        If ReloadForm Then LoadProperty()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Returns False only when the user picks Cancel, or picks Yes and the save fails.
+    ''' </summary>
+    Private Function CheckCloseForm() As Boolean
+        If cmdSave.Enabled Then
+            Select Case MsgBoxes.WouldYouLikeToSave()
+                Case DialogResult.Yes
+                    If Not SaveProperty(False) Then Return False
+                Case DialogResult.Cancel
+                    Return False
+            End Select
+        End If
+        Return True
+    End Function
+
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        SaveProperty()
+    End Sub
+
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub PropertyForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If CheckCloseForm() Then
+            cmdSave.Enabled = False
+            TalneVioApp.MainForm.RemoveFromArray(mUniqueCode, Me)
+        Else
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub DataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFileAsName.TextChanged, txtStreetNumber.TextChanged, txtStreetName.TextChanged, txtCity.TextChanged, txtState.TextChanged, txtZip.TextChanged, txtNumSqFt.TextChanged, txtNumUnits.TextChanged, cmbMainContact.SelectedValueChanged
+        If Not DataLoading Then cmdSave.Enabled = True
+    End Sub
+#End Region
+
+#Region "Financial dialogs"
+    Private Sub cmdRentRoll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRentRoll.Click
+        RentRollForm.OpenForm(Me, rentrollcoldatatable, txtTotalRentalIncome, txtAdditionalRentalIncome, CInt(Val(prop.PropertyTypeUC_FK & "")))
+    End Sub
+
+    Private Sub cmdExpenses_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExpenses.Click
+        ExpenseForm.OpenForm(Me, ExpenseColDataTable, txtTotalCurrentExpenses, ExpColCurrent, ExpColCurrent1, ExpColCurrent2)
+    End Sub
+
+    Private Sub cmdAddIncome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddIncome.Click
+        AddIncomeForm.OpenForm(Me, AddIncomeColDataTable, txtOtherIncome)
+    End Sub
+
+    Private Sub cmdClosingCosts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClosingCosts.Click
+        ClosingCostsForm.OpenForm(Me, ClosingCostsColDataTable, txtROIClosingCostDollars)
+    End Sub
+
+    Private Sub cmdReplacementReserves_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplacementReserves.Click
+        ReplacementReservesForm.OpenForm(Me, prop.PropertyFinancial, txtReplacementReserve)
+    End Sub
+#End Region
+
+End Class
