@@ -40,7 +40,7 @@ namespace Janus.Windows.TimeLine
 			TimeLineFormatStyle tlfsMerged;
 			TimeLineFormatStyle tlfsItemBarMerged;
 			Rectangle rectClient = this.ClientRectangle;
-			drawFromItem = GetColumnIndexByX(rectClient.Left);
+			drawFromItem = GetItemsAreaLeft(rectClient.Left);
 			foreach (TimeLineItem currentItem in paintedItems)
 			{
 				if (currentItem.Visible_)
@@ -451,9 +451,9 @@ namespace Janus.Windows.TimeLine
 						// Inner rows are indented by groupIndent pixels per level.
 						int left = this.ClientRectangle.Left + (groupIndent * currentRow.GroupIndex);
 						//Dibujar RowHeader
-						if (currentRow.Parent != null)
+						if (currentRow.GroupRow != null)
 						{
-							if (currentRow.Bounds.IsEmpty == false)
+							if (currentRow.GroupRowHeaderRectangle.IsEmpty == false)
 							{
 								PaintRowHeader(g, rowTop, startingY, currentRow, currentRow.GroupRow, previousRow, stringFormat, rowHeaderIsThemed, visualStyleRowHeader, defaultRowHeaderStyle, viewRectangle);
 							}
@@ -475,20 +475,20 @@ namespace Janus.Windows.TimeLine
 				}
 				else //no visible so (Empty): 
 				{
-					if (currentRow.Parent != null)
+					if (currentRow.GroupRow != null)
 					{
 						// maxY is how many row steps this header row spans. Example: RowHeight 20
 						// and bounds height 57 give maxY 3. With this row at number 5 and topRow at
 						// 6, it still reaches into the view, so its header is drawn 19 pixels
 						// above the first row and rowTop is put back afterwards.
-						int maxY = currentRow.Bounds.Height / (RowHeight - 1);
+						int maxY = currentRow.GroupRowHeaderRectangle.Height / (RowHeight - 1);
 						if (currentRow.NodeIndex + maxY > topRow.NodeIndex)
 						{
 							rowTop -= ((topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1));
 							//Dibujar RowHeader
 							if (currentRow.GroupRow != null)
 							{
-								if (currentRow.Bounds.IsEmpty == false)
+								if (currentRow.GroupRowHeaderRectangle.IsEmpty == false)
 								{
 									PaintRowHeader(g, rowTop, startingY, currentRow, 
 										currentRow.GroupRow, previousRow, 

@@ -1477,14 +1477,6 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// The index of the bottom-tier interval at x, counted from the first one shown.
-		/// </summary>
-		private int GetColumnIndexByX(int x)
-		{
-			return (int)Math.Floor((x - columnWidth) / intervalWidth);
-		}
-
-		/// <summary>
 		/// Drops the focused item, as when the selection changes.
 		/// </summary>
 		internal void ClearFocusedItem()

@@ -39,7 +39,7 @@ namespace Janus.Windows.TimeLine
         private TimeLineLicenseProvider.TimeLineLicense license;
         private bool useDefaultMenu;
         private ContextMenu defaultContextMenu;
-        private bool allowEdit;
+        private bool allowEdit = true;
         private DateTime firstDate;
         private int firstDateOffset;
         private bool allowItemResize;
@@ -94,7 +94,7 @@ namespace Janus.Windows.TimeLine
         private CurrencyManager currencyManager;
         private TimeLineGroupCollection groups;
         internal bool groupsChanged;
-        private int groupIndent;
+        private int groupIndent = 20;
         private GroupMode groupMode;
         private bool groupHeaderVisible;
         private CurrencyManager previousCurrencyManager;
@@ -234,7 +234,7 @@ namespace Janus.Windows.TimeLine
         private string noItemsText;
         private bool noItemsTextVisible;
         private string dateFormat;
-        private int toolTipDelay;
+        private int toolTipDelay = 5000;
         private TimeLineWatermarkImage watermarkImage;
         private FocusZone focusZone;
         private bool calendarFocused;
@@ -250,7 +250,7 @@ namespace Janus.Windows.TimeLine
         private bool layoutApplied = true;
         private CurrencyManager listManager;
         private bool allowExpandRowHeader;
-        private int rowHeaderWidth;
+        private int rowHeaderWidth = 120;
         private bool showLastGroupAsRowHeader;
         private bool handleItemChanged = true;
         private bool handleItemAdded = true;
@@ -263,10 +263,10 @@ namespace Janus.Windows.TimeLine
         private int defaultRowHeight;
         private ArrayList paintedItems;
         private ArrayList paintedSelectedItems;
-        private bool showItemsDurationBar;
-        private bool showLabel;
-        private int maximumLabelLength;
-        private int minItemWidth;
+        private bool showItemsDurationBar = true;
+        private bool showLabel = true;
+        private int maximumLabelLength = -1;
+        private int minItemWidth = 20;
         private double visibleStartPixel;
         private double visibleEndPixel;
         private bool itemsLayoutPending;
