@@ -273,6 +273,77 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
         End Select
     End Function
 
+    ''' <summary>
+    ''' Shows one wizard tab's part of myReportCriteria in its controls, as SaveTab stored it, when
+    ''' the wizard arrives on the tab. The grids are rechecked from the stored code lists, so checks
+    ''' survive the lists being refilled (the statuses after the transaction types change) and
+    ''' saved criteria appear again; "ALLSELECTED" matches no row and leaves them unchecked, which
+    ''' SaveTab reads back as all. Values never stored keep the controls as they are.
+    ''' </summary>
+    Private Function LoadTab(ByVal TabNum As clsReportCriteria.eReportTabs)
+        Select Case TabNum
+            Case clsReportCriteria.eReportTabs.eReportCriteriaOpt
+                If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
+                    If myReportCriteria.withCommissions = True Then : optWithCommissions.Checked = True
+                    Else : optWithoutCommissions.Checked = True
+                    End If
+                End If
+                If framePropertyType.Visible = True Then
+                    If myReportCriteria.isResidential = True Then : rdbPropResidReport.Checked = True
+                    Else : rdbPropertyListReport.Checked = True
+                    End If
+                End If
+            Case clsReportCriteria.eReportTabs.eTypeShortLong
+                If myReportCriteria.reportType = clsReportCriteria.eReportType.eLong Then : rdbLongReport.Checked = True
+                ElseIf myReportCriteria.reportType = clsReportCriteria.eReportType.eShort Then : rdbShortReport.Checked = True
+                End If
+            Case clsReportCriteria.eReportTabs.eCriteriaPropType
+                GridEx.RecheckValuesInGridex(grdTypes, "Include?", myReportCriteria.selectedTypes, "HiddenUC")
+                If grdHouseTypes.Visible = True Then
+                    GridEx.RecheckValuesInGridex(grdHouseTypes, "Include?", myReportCriteria.selectedPropHouseTypes, "HiddenUC")
+                End If
+            Case clsReportCriteria.eReportTabs.eCityState
+                If myReportCriteria.selectedCities <> "ALLSELECTED" Then : txtCities.Text = myReportCriteria.selectedCities
+                Else : txtCities.Text = ""
+                End If
+                GridEx.RecheckValuesInGridex(grdStates, "Include?", myReportCriteria.selectedStates, "Statecode")
+            Case clsReportCriteria.eReportTabs.eSalespeople
+                GridEx.RecheckValuesInGridex(grdSalespeople, "Include?", myReportCriteria.selectedSalespeople, "HiddenABookUC")
+                ' 1 = on the deal, 2 = in the deal's commissions, 3 = both; 0 was never saved.
+                If myReportCriteria.SalespeopleVsCommissionSplitters = 1 Then : optSalespeopleOnDeal.Checked = True
+                ElseIf myReportCriteria.SalespeopleVsCommissionSplitters = 2 Then : optSalespeopleInDealCommis.Checked = True
+                ElseIf myReportCriteria.SalespeopleVsCommissionSplitters = 3 Then : optSalespeopleBoth.Checked = True
+                End If
+                Me.chkSeparateSheets.Checked = myReportCriteria.separateSheets
+            Case clsReportCriteria.eReportTabs.eTransStatus
+                GridEx.RecheckValuesInGridex(grdStatus, "Include?", myReportCriteria.selectedStatus, "HiddenUC")
+                GridEx.RecheckValuesInGridex(grdstatusChangedTo, "Include?", myReportCriteria.selectedStatusChangedTo, "HiddenUC")
+                If IsDate(myReportCriteria.CurrentStatusChangedFromDate) Then cmbCurrentStatusChangedDateFrom.Value = CDate(myReportCriteria.CurrentStatusChangedFromDate)
+                If IsDate(myReportCriteria.CurrentStatusChangedToDate) Then cmbCurrentStatusChangedDateTo.Value = CDate(myReportCriteria.CurrentStatusChangedToDate)
+                If IsDate(myReportCriteria.StatusChangedFromDate) Then cmbStatusChangedDateFrom.Value = CDate(myReportCriteria.StatusChangedFromDate)
+                If IsDate(myReportCriteria.StatusChangedToDate) Then cmbStatusChangedDateTo.Value = CDate(myReportCriteria.StatusChangedToDate)
+            Case clsReportCriteria.eReportTabs.eMainContact
+                GridEx.RecheckValuesInGridex(grdMainContact, "Include?", myReportCriteria.selectedMainContact, "HiddenUC")
+            Case clsReportCriteria.eReportTabs.eBanks
+                GridEx.RecheckValuesInGridex(grdBanks, "Include?", myReportCriteria.selectedBanks, "HiddenUC")
+                If clsSYSATRAGlobal.SoftwareLevel > 2 Then
+                    ckExpectedClosingDate.Checked = myReportCriteria.ExpectedClosingDateSelected
+                    If IsDate(myReportCriteria.ExpectedClosingDateFrom) Then cmbExpectedClosingDateFrom.Value = CDate(myReportCriteria.ExpectedClosingDateFrom)
+                    If IsDate(myReportCriteria.ExpectedClosingDateTo) Then cmbExpectedClosingDateTo.Value = CDate(myReportCriteria.ExpectedClosingDateTo)
+                End If
+            Case clsReportCriteria.eReportTabs.ePhotos
+                GridEx.RecheckValuesInGridex(Me.grdPhotos, "Include?", myReportCriteria.selectedPhotos, "HiddenUC")
+            Case clsReportCriteria.eReportTabs.eContactGrouping
+                ' 1 = all, 2 = mine, 3 = others, as SaveTab numbers them.
+                If Val(myReportCriteria.ContactGroupToPrint & "") = 1 Then : optAllContacts.Checked = True
+                ElseIf Val(myReportCriteria.ContactGroupToPrint & "") = 2 Then : optMyContacts.Checked = True
+                ElseIf Val(myReportCriteria.ContactGroupToPrint & "") = 3 Then : optOthersContacts.Checked = True
+                    GridEx.RecheckValuesInGridex(Me.grdUsers, "Include?", myReportCriteria.SelectedUsers, "HiddenUC")
+                End If
+            Case Else
+        End Select
+    End Function
+
 
 #End Region
 
