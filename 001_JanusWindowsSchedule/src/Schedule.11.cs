@@ -983,6 +983,8 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public TimeSpan GetTimeAt(int x, int y)
 		{
+			if (this.UsesSimpleView())
+				return this.GetSimpleDateTimeAt(x, y).TimeOfDay;
 			DayHeader area = this.GetIntervalAreaAt(x, y);
 			if (area != null)
 			{
@@ -996,6 +998,8 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public DateTime GetDateAt(int x, int y)
 		{
+			if (this.UsesSimpleView())
+				return this.GetSimpleDateTimeAt(x, y).Date;
 			DateTime start;
 			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{
@@ -1051,6 +1055,8 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public DateTime GetDateTimeAt(int x, int y)
 		{
+			if (this.UsesSimpleView())
+				return this.GetSimpleDateTimeAt(x, y);
 			DateTime date = this.GetDateAt(x, y);
 			if (this.view == Janus.Windows.Schedule.ScheduleView.DayView)
 			{

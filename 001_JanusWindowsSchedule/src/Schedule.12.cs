@@ -824,6 +824,18 @@ namespace Janus.Windows.Schedule
 		}
 		protected override void OnDoubleClick(EventArgs e)
 		{
+			// The plain rendering: a double click on an appointment raises AppointmentDoubleClick,
+			// elsewhere DoubleClick.
+			if (this.UsesSimpleView())
+			{
+				Point at = PointToClient(Cursor.Position);
+				ScheduleAppointment app = this.GetSimpleAppointmentAt(at.X, at.Y);
+				if (app != null)
+					this.OnAppointmentDoubleClick(app);
+				else
+					base.OnDoubleClick(e);
+				return;
+			}
 			if (this.headerDragging)
 			{
 				Point point = Cursor.Position;

@@ -28,6 +28,12 @@ namespace Janus.Windows.Schedule
         {
             FocusHelper.FocusControl(this);
             base.OnMouseDown(e);
+            // The plain rendering (Schedule.SimpleView.cs) does its own hit testing.
+            if (this.UsesSimpleView())
+            {
+                this.SimpleMouseDown(e);
+                return;
+            }
             if (e.Button == MouseButtons.Left)
             {
                 this.LeftButtonDown = true;

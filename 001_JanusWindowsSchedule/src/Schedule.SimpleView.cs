@@ -47,8 +47,76 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
+		// What the last plain rendering drew where: appointment boxes and the time/day cells.
+		private ArrayList simpleBoxes = new ArrayList();
+		private ArrayList simpleCells = new ArrayList();
+
+		private class SimpleItem
+		{
+			internal Rectangle Bounds;
+			internal ScheduleAppointment Appointment;
+			internal DateTime Start;
+			internal TimeSpan Length;
+		}
+
+		/// The appointment drawn under a client point (the last drawn wins), or null.
+		internal ScheduleAppointment GetSimpleAppointmentAt(int x, int y)
+		{
+			for (int i = this.simpleBoxes.Count - 1; i >= 0; i--)
+			{
+				SimpleItem item = (SimpleItem)this.simpleBoxes[i];
+				if (item.Bounds.Contains(x, y))
+					return item.Appointment;
+			}
+			return null;
+		}
+
+		/// The time cell (day view, week view) or day cell (month view) under a client point.
+		private SimpleItem GetSimpleCellAt(int x, int y)
+		{
+			foreach (SimpleItem item in this.simpleCells)
+				if (item.Bounds.Contains(x, y))
+					return item;
+			return null;
+		}
+
+		/// The date and time of the cell under a client point, or DateTime.MinValue.
+		internal DateTime GetSimpleDateTimeAt(int x, int y)
+		{
+			SimpleItem cell = this.GetSimpleCellAt(x, y);
+			return cell != null ? cell.Start : DateTime.MinValue;
+		}
+
+		/// Mouse down on the plain rendering: an appointment is selected, or the time cell.
+		private void SimpleMouseDown(MouseEventArgs e)
+		{
+			ScheduleAppointment app = this.GetSimpleAppointmentAt(e.X, e.Y);
+			if (app != null)
+			{
+				if (!this.selectedAppointments.Contains(app))
+				{
+					this.selectedAppointments.RemoveAllSilent();
+					this.selectedAppointments.Add(app);
+				}
+				this.currentAppointment = app;
+			}
+			else
+			{
+				SimpleItem cell = this.GetSimpleCellAt(e.X, e.Y);
+				if (cell != null)
+				{
+					this.selectionRange = new DateRange(cell.Start, cell.Start.Add(cell.Length));
+					this.selectedAppointments.Clear();
+					this.currentAppointment = null;
+				}
+			}
+			this.Invalidate();
+		}
+
 		private void PaintSimpleView(Graphics g)
 		{
+			this.simpleBoxes.Clear();
+			this.simpleCells.Clear();
 			Rectangle area = this.ClientRectangle;
 			g.FillRectangle(SystemBrushes.Window, area);
 			if (area.Width < 20 || area.Height < 20)
@@ -102,6 +170,22 @@ namespace Janus.Windows.Schedule
 					g.DrawLine(grid, x, area.Top, x, area.Bottom);
 					g.DrawString(day.ToString(days == 1 ? "D" : "ddd d", CultureInfo.CurrentCulture), font, text,
 						new RectangleF(x, area.Top, columnWidth, header), centre);
+					for (int r = 0; r < rows; r++)
+					{
+						SimpleItem cell = new SimpleItem();
+						cell.Bounds = new Rectangle(x, area.Top + header + r * rowHeight, columnWidth, rowHeight);
+						cell.Start = day.Date.Add(firstTime.TimeOfDay).AddMinutes(r * slotMinutes);
+						cell.Length = TimeSpan.FromMinutes(slotMinutes);
+						this.simpleCells.Add(cell);
+					}
+					if (this.selectionRange.Start.Date == day.Date && this.selectedAppointments.Count == 0)
+					{
+						double selTop = (this.selectionRange.Start - day.Date.Add(firstTime.TimeOfDay)).TotalMinutes / slotMinutes;
+						double selLength = Math.Max(1.0, (this.selectionRange.End - this.selectionRange.Start).TotalMinutes / slotMinutes);
+						if (selTop >= 0 && selTop < rows)
+							using (Brush sel = new SolidBrush(Color.FromArgb(80, SystemColors.Highlight)))
+								g.FillRectangle(sel, x + 1, area.Top + header + (int)(selTop * rowHeight), columnWidth - 1, (int)(selLength * rowHeight));
+					}
 					foreach (ScheduleAppointment a in this.GetShownAppointments(day, day.AddDays(1)))
 					{
 						double top = (a.StartTime - firstTime.AddDays(d)).TotalMinutes / slotMinutes;
@@ -114,7 +198,13 @@ namespace Janus.Windows.Schedule
 							columnWidth - 6, Math.Max(rowHeight - 2, (int)(length * rowHeight) - 2));
 						g.FillRectangle(appBrush, box);
 						g.DrawRectangle(appPen, box);
+						if (this.selectedAppointments.Contains(a))
+							g.DrawRectangle(SystemPens.Highlight, box.X + 1, box.Y + 1, box.Width - 2, box.Height - 2);
 						g.DrawString(a.StartTime.ToString("t", CultureInfo.CurrentCulture) + " " + a.Text, font, text, box);
+						SimpleItem drawn = new SimpleItem();
+						drawn.Bounds = box;
+						drawn.Appointment = a;
+						this.simpleBoxes.Add(drawn);
 					}
 				}
 				g.DrawRectangle(SystemPens.ControlDark, area.Left, area.Top, area.Width - 1, area.Height - 1);
@@ -150,6 +240,11 @@ namespace Janus.Windows.Schedule
 						DateTime day = first.AddDays(w * 7 + d);
 						Rectangle cell = new Rectangle(area.Left + d * columnWidth, area.Top + header + w * rowHeight, columnWidth, rowHeight);
 						g.DrawRectangle(grid, cell);
+						SimpleItem dayCell = new SimpleItem();
+						dayCell.Bounds = cell;
+						dayCell.Start = day;
+						dayCell.Length = TimeSpan.FromDays(1);
+						this.simpleCells.Add(dayCell);
 						g.DrawString(day.Day == 1 ? day.ToString("MMM d", CultureInfo.CurrentCulture) : day.Day.ToString(CultureInfo.CurrentCulture),
 							font, day.Month == this.currentDate.Month ? text : grey, cell.Left + 2, cell.Top + 1);
 						int line = 1;
@@ -161,6 +256,10 @@ namespace Janus.Windows.Schedule
 							Rectangle box = new Rectangle(cell.Left + 2, y, cell.Width - 4, font.Height);
 							g.FillRectangle(appBrush, box);
 							g.DrawString(a.StartTime.ToString("t", CultureInfo.CurrentCulture) + " " + a.Text, font, text, box);
+							SimpleItem drawn = new SimpleItem();
+							drawn.Bounds = box;
+							drawn.Appointment = a;
+							this.simpleBoxes.Add(drawn);
 							line++;
 						}
 					}

@@ -200,6 +200,30 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void ClickSelectsTheAppointmentAtThePoint()
+        {
+            schedule.View = ScheduleView.DayView;
+            schedule.Date = Day(4);
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            schedule.Appointments.Add(a);
+            schedule.Refresh();
+            Application.DoEvents();
+            var down = typeof(Control).GetMethod("OnMouseDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            int x = schedule.Width / 2, found = -1;
+            for (int y = 0; y < schedule.Height && found < 0; y += 3)
+            {
+                down.Invoke(schedule, new object[] { new MouseEventArgs(MouseButtons.Left, 1, x, y, 0) });
+                if (schedule.SelectedAppointments.Count == 1)
+                    found = y;
+            }
+            Assert.True(found >= 0);
+            Assert.Same(a, schedule.SelectedAppointments[0]);
+            // The same point gives the appointment's date and a time inside it.
+            Assert.Equal(Day(4), schedule.GetDateAt(x, found));
+            Assert.InRange(schedule.GetTimeAt(x, found), TimeSpan.FromHours(9), TimeSpan.FromHours(10));
+        }
+
+        [Fact]
         public void DeletedOccurrenceBecomesAnException()
         {
             ScheduleAppointment master = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "Daily");
