@@ -308,7 +308,7 @@ On Error Resume Next
                 Process.Start(FenriLio.Functions.App.GetAppPath() & "TalneVio.exe")
                 TalneVioApp.MainForm.CloseDialogForm(Nothing)
                 Me.Dispose()
-                TalneVioApp.EndApplication()
+                TalneVioApp.ab.EndApplication()
             Else
                 TalneVio.Global.MsgBoxes.StandardError("Incorrect Password", "TalneVio")
             End If
