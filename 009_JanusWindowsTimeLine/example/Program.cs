@@ -46,10 +46,14 @@ static class Program
         report.Tick += delegate
         {
             report.Stop();
+            if (report.Tag != null)
+                return;
+            report.Tag = "printed";
             timeLine.Refresh();
             Console.WriteLine("{0} items", timeLine.Items.Count);
             foreach (TimeLineItem item in timeLine.Items)
                 Console.WriteLine("{0} {1:yyyy-MM-dd}..{2:yyyy-MM-dd} in{3}", item.Text, item.StartTime, item.EndTime, item.ParentRow != null ? item.ParentRow.GroupCaption : " no group");
+            Console.Out.Flush();
         };
         report.Start();
         if (args.Length > 0)

@@ -202,7 +202,7 @@ namespace Janus.Windows.TimeLine
 		private void PaintItemBackground(System.Drawing.Graphics g, TimeLineItem currentItem, TimeLineFormatStyle tlfsItem, 
 			Rectangle viewRectangle)
 		{
-			Rectangle rItemBounds = Utilities.ToRectangle(currentItem.proposedLayoutRectangle);
+			Rectangle rItemBounds = currentItem.ItemBarRectangle;
 			Brush b = tlfsItem.GetBackColorBrush(rItemBounds);
             
 
