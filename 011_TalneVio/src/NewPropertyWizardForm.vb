@@ -27,7 +27,7 @@ Public Class NewPropertyWizardForm
             "FROM tblPropertyClassification ORDER BY PropertyClassificationType")
         If PropertyClass <> "" Then Functions.ComboBox.SetComboSelectionValue(f.cmbPropertyClass, PropertyClass)
         f.RefreshAllContactCombos()
-        f.ShowDialog()
+        TalneVioApp.MainForm.DisplayDialogForm(f)
     End Sub
 
     ''' <summary>
