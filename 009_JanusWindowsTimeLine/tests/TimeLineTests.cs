@@ -118,11 +118,33 @@ public class TimeLineTests : IDisposable
         Assert.Equal(4, timeLine.Items.Count);
     }
 
-    [Fact]
-    public void FormatConditionNeedsAFieldOrAFilter()
+    // True when some pixel of the item's row, over its first day, is drawn red.
+    private bool DrawnRed(Bitmap bitmap, string text, int x)
     {
-        timeLine.FormatConditions.Add(new TimeLineFormatCondition(team, ConditionOperator.Equal, "Design"));
-        Assert.Equal(1, timeLine.FormatConditions.Count);
+        int top = RowOf(text, x);
+        for (int y = top; y < top + timeLine.RowHeight - 1; y++)
+            for (int px = x - timeLine.IntervalWidth / 2 + 2; px < x + timeLine.IntervalWidth / 2; px++)
+            {
+                Color c = bitmap.GetPixel(px, y);
+                if (c.R > 200 && c.G < 80 && c.B < 80)
+                    return true;
+            }
+        return false;
+    }
+
+    [Fact]
+    public void FormatConditionStylesMatchingItems()
+    {
+        TimeLineFormatCondition condition = new TimeLineFormatCondition(team, ConditionOperator.Equal, "Design");
+        condition.FormatStyle.ForeColor = Color.Red;
+        timeLine.FormatConditions.Add(condition);
+        Redraw();
+        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
+        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
+        int day = timeLine.IntervalWidth;
+        Assert.True(DrawnRed(bitmap, "Plan", day + day / 2));
+        Assert.False(DrawnRed(bitmap, "Build", 3 * day + day / 2));
+
         // A condition with neither a field nor a filter condition is refused.
         Assert.Throws<ArgumentException>(() => timeLine.FormatConditions.Add(new TimeLineFormatCondition()));
         Assert.Equal(1, timeLine.FormatConditions.Count);
