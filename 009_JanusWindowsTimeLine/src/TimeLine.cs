@@ -43,8 +43,8 @@ namespace Janus.Windows.TimeLine
         private DateTime firstDate;
         private int firstDateOffset;
         private bool allowItemResize;
-        private bool allowMultiSelect;
-        private AllowItemDrag allowItemDrag;
+        private bool allowMultiSelect = true;
+        private AllowItemDrag allowItemDrag = AllowItemDrag.All;
         private bool readOnly;
         private object dataSource;
         internal bool dataBinding;
@@ -88,7 +88,7 @@ namespace Janus.Windows.TimeLine
         private bool snapToGridLines;
         // The area HitTest gives for the current item's corner; null while there is none.
         private object visibleEditorItem;
-        private ItemSizeMode itemSizeMode;
+        private ItemSizeMode itemSizeMode = ItemSizeMode.TextBased;
         private bool rowsDirty;
         private BindingMemberInfo dataMember;
         private CurrencyManager currencyManager;
@@ -107,7 +107,7 @@ namespace Janus.Windows.TimeLine
         internal bool rowsInvalid;
         private string itemToolTipMember;
         private string itemToolTipFormat;
-        private ItemToolTip itemToolTip;
+        private ItemToolTip itemToolTip = ItemToolTip.UseToolTipText;
         private TimeLineGroupRow[] groupRows;
         private ArrayList visibleRows;
         private RowNodeCollection rowCache;
@@ -129,10 +129,10 @@ namespace Janus.Windows.TimeLine
         private int focusedItemIndex;
         private TimeLineField currentField;
         private TimeLineFieldCollection fields;
-        private AlphaMode alphaMode;
+        private AlphaMode alphaMode = AlphaMode.Opaque;
         private AlphaMode selectionAlphaMode;
         private AlphaMode headerAlphaMode;
-        private int alphaLevel;
+        private int alphaLevel = 255;
         private float zoomFactor;
         private Color selectionColor;
         internal int rowHeight;
@@ -193,12 +193,12 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         private DateTime rangeAnchor;
         private GroupMode defaultGroupMode = GroupMode.Expanded;
-        private BackgroundImageDrawMode backgroundImageDrawMode;
+        private BackgroundImageDrawMode backgroundImageDrawMode = BackgroundImageDrawMode.Stretch;
         private TimeSpan dayStart;
         private TimeSpan dayEnd;
-        private DayOfWeek workWeekStart;
+        private DayOfWeek workWeekStart = DayOfWeek.Monday | DayOfWeek.Tuesday | DayOfWeek.Wednesday | DayOfWeek.Thursday | DayOfWeek.Friday;
         private TimeLineFormatStyle groupRowFormatStyle;
-        private HideSelection hideSelection;
+        private HideSelection hideSelection = HideSelection.HighlightInactive;
         private TimeLineFormatStyle selectedFormatStyle;
         private TimeLineFormatStyle itemFormatStyle;
         private TimeLineFormatStyle selectedInactiveFormatStyle;
@@ -206,14 +206,14 @@ namespace Janus.Windows.TimeLine
         private Timescale topTier;
         private Timescale middleTier;
         private Timescale bottomTier;
-        private TimescaleTiers timescaleTiers;
+        private TimescaleTiers timescaleTiers = TimescaleTiers.TwoTiers;
         private TimeLineFormatStyle workingTimeFormatStyle;
         private TimeLineFormatStyle nonWorkingTimeFormatStyle;
         private TimeLineFormatStyle groupTotalsFormatStyle;
         private TimeLineFormatStyle focusCellFormatStyle;
         private TimeLineFormatStyle timeLineFormatStyle;
         private int borderWidth;
-        private Appearance appearance;
+        private Appearance appearance = Appearance.Light3D;
         private ItemsLineStyle itemsLineStyle;
         private RowInfo hotRow;
         private Rectangle itemsArea;
@@ -222,13 +222,13 @@ namespace Janus.Windows.TimeLine
         private Image collapsedGroupImage;
         private Image itemImage;
         private Image backgroundImage;
-        private ImageSource imageSource;
+        private ImageSource imageSource = ImageSource.ExternalImageList;
         private ImageList internalImageList;
         private ImageList imageList;
         private bool showWeekNumbers;
         private System.Globalization.CalendarWeekRule calendarWeekRule;
-        private DayOfWeek firstDayOfWeek;
-        private GridLines gridLines;
+        private DayOfWeek firstDayOfWeek = DayOfWeek.Sunday;
+        private GridLines gridLines = GridLines.None;
         private GridLineStyle gridLineStyle;
         private Color gridLineColor;
         private string noItemsText;
@@ -246,10 +246,10 @@ namespace Janus.Windows.TimeLine
         private bool calendarDropped;
         private int intervalWidth;
         private bool forceDropOnIntervals;
-        private bool dropDownNavigator;
+        private bool dropDownNavigator = true;
         private bool layoutApplied = true;
         private CurrencyManager listManager;
-        private bool allowExpandRowHeader;
+        private bool allowExpandRowHeader = true;
         private int rowHeaderWidth = 120;
         private bool showLastGroupAsRowHeader;
         private bool handleItemChanged = true;
@@ -288,10 +288,10 @@ namespace Janus.Windows.TimeLine
         private TimeLineFormatStyle rowHeadersFormatStyle;
         private Image expandedHighlightImage;
         private Image collapsedHighlightImage;
-        private string yearText;
-        private string weekText;
+        private string yearText = "Year";
+        private string weekText = "Week";
         private int intervalSize = 100;
-        private bool acceptsTab;
+        private bool acceptsTab = true;
         private ToolTipWindow myToolTip;
         private BindingMemberInfo toolTipMember;
         private bool changingDataSource;
