@@ -120,7 +120,7 @@ Public Class EventHandlerTests
         Dim search As PropertyDealSearchForm = Application.OpenForms.OfType(Of PropertyDealSearchForm)().Single()
         Try
             Dim listed As DataTable = CType(CType(Member(search, "gexResults"), Janus.Windows.GridEX.GridEX).DataSource, DataTable)
-            Assert.Contains(name, listed.Rows.Cast(Of DataRow)().Select(Function(r) r("Property Name") & ""))
+            Assert.Contains(name, listed.Rows.Cast(Of DataRow)().Select(Function(r) r("Property Name").ToString()))
         Finally
             search.Close()
         End Try

@@ -24,7 +24,7 @@ Public Class User
             sSQL = "SELECT dbo.tblAddressBook.ABookFileAs AS FileAs" & _
              " FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON" & _
              " dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode" & _
-             " WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+             " WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dtFromTable = GetDataTable(sSQL, False)
             If dtFromTable.Rows.Count > 0 Then
                 ' & "" turns a DBNull column into "". An empty UserID or unknown user returns
@@ -54,7 +54,7 @@ Public Class User
         Dim sSQL As String
         Dim dt As DataTable
         If UserID <> "" Then
-            sSQL = "SELECT dbo.tblAddressBook.ABookFirstName AS FirstName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            sSQL = "SELECT dbo.tblAddressBook.ABookFirstName AS FirstName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
         Else
             ' With no UserID this takes TOP 1 with no ORDER BY and no Deleted filter, so the user
             ' it reads from is not fixed.
@@ -77,7 +77,7 @@ Public Class User
         Dim sSQL As String
         Dim dt As DataTable
         If UserID <> "" Then
-            sSQL = "SELECT dbo.tblAddressBook.ABookLastName AS LastName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            sSQL = "SELECT dbo.tblAddressBook.ABookLastName AS LastName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
         Else
             ' Same TOP 1 rule as GetUserFirstName when no UserID is given.
             sSQL = "SELECT TOP 1 dbo.tblAddressBook.ABookLastName AS LastName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode"
@@ -98,7 +98,7 @@ Public Class User
         Dim sSQL As String
         Dim dt As DataTable
         If UserID <> "" Then
-            sSQL = "SELECT dbo.tblAddressBook.ABookCompanyName AS CompanyName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            sSQL = "SELECT dbo.tblAddressBook.ABookCompanyName AS CompanyName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
         Else
             ' Same TOP 1 rule as GetUserFirstName when no UserID is given.
             sSQL = "SELECT TOP 1 dbo.tblAddressBook.ABookCompanyName AS CompanyName FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode "
@@ -117,7 +117,7 @@ Public Class User
         If UserId <> "" Then
             ' ABookUniqueCode_FK is returned as text. An empty UserID or unknown user gives
             ' Nothing.
-            sQuery = "SELECT dbo.tblUserSecurity.ABookUniqueCode_FK AS UniqueCode FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserId)
+            sQuery = "SELECT dbo.tblUserSecurity.ABookUniqueCode_FK AS UniqueCode FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserId)
             dt = GetDataTable(sQuery, False)
             If dt.Rows.Count > 0 Then
                 Return dt.Rows(0).Item("UniqueCode") & ""
@@ -131,7 +131,7 @@ Public Class User
         If UserID <> "" Then
             ' Returns UserID as stored, so a caller gets the stored capitalization when the
             ' column's collation matches case-insensitively.
-            sQuery = "SELECT dbo.tblUserSecurity.UserID AS UserCaps FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            sQuery = "SELECT dbo.tblUserSecurity.UserID AS UserCaps FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dt = GetDataTable(sQuery, False)
             If dt.Rows.Count > 0 Then
                 Return dt.Rows(0).Item("UserCaps") & ""
@@ -146,7 +146,7 @@ Public Class User
         If UserID <> "" Then
             ' Returns the Password column unchanged. An empty UserID or unknown user gives
             ' Nothing.
-            sQuery = "SELECT dbo.tblUserSecurity.Password AS UserPassword FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            sQuery = "SELECT dbo.tblUserSecurity.Password AS UserPassword FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dt = GetDataTable(sQuery, False)
             If dt.Rows.Count > 0 Then
                 Return dt.Rows(0).Item("UserPassword") & ""
@@ -164,7 +164,7 @@ Public Class User
             " dbo.tblAddressBook.Email3 as Email3" & _
             " FROM dbo.tblUserSecurity INNER JOIN dbo.tblAddressBook ON" & _
              " dbo.tblUserSecurity.ABookUniqueCode_FK = dbo.tblAddressBook.ABookUniqueCode" & _
-             " WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+             " WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dt = GetDataTable(sQuery, False)
             If dt.Rows.Count > 0 Then
                 ' Falls back from Email1 to Email2 to Email3. If all three are empty the result is
@@ -191,7 +191,7 @@ Public Class User
         Dim dt As DataTable
         If UserID <> "" Then
             sSQL = "SELECT UserSecurityGroupID AS GroupID" & _
-            " FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & ZallaLix.GlobalFunctions.SqlFormatCharValue(UserID)
+            " FROM dbo.tblUserSecurity WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dt = GetDataTable(sSQL, False)
             If dt.Rows.Count > 0 Then
                 ' An empty GroupID gives Nothing and an unknown user gives "". The column value

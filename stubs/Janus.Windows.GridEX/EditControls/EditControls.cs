@@ -47,7 +47,7 @@ namespace Janus.Windows.GridEX.EditControls
         public int DecimalDigits { get => decimalDigits; set { decimalDigits = value; ShowValue(); } }
         public event EventHandler ValueChanged;
 
-        /// <summary>The number (decimal), or DBNull/0 for an empty box as NullBehavior says.</summary>
+        /// <summary>The number (decimal), or DBNull/0/Nothing for an empty box as NullBehavior says.</summary>
         [Bindable(true)]
         public object Value
         {
@@ -63,7 +63,9 @@ namespace Janus.Windows.GridEX.EditControls
             }
         }
 
-        private object EmptyValue => NullBehavior.ToString().IndexOf("Zero", StringComparison.OrdinalIgnoreCase) >= 0 ? (object)0m : DBNull.Value;
+        // Zero behaviours give 0, DBNull ones DBNull, the other null ones (ValueNull, Null, SetToNull...) Nothing.
+        private object EmptyValue => Has("Zero") ? (object)0m : Has("DBNull") || !Has("Null") ? DBNull.Value : null;
+        private bool Has(string word) => NullBehavior.ToString().IndexOf(word, StringComparison.OrdinalIgnoreCase) >= 0;
 
         private void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
 
