@@ -371,6 +371,15 @@ namespace SqlServerStub
         // ------------------------------------------------------------ user functions
         public bool IsFunction(string name) { var t = ProcText(name); return t != null && t.StartsWith("CREATE FUNCTION"); }
 
+        /// <summary>A scalar function's declared RETURNS type (the type of its result column).</summary>
+        public string FunctionType(string name)
+        {
+            string text = ProcText(name);
+            if (text == null || !text.StartsWith("CREATE FUNCTION")) return null;
+            var parser = new Parser(text, this); parser.ProcHeader();
+            return parser.ReturnTable == null && parser.Returns != "table" ? parser.Returns : null;
+        }
+
         int fnDepth;
 
         /// <summary>Runs a function: a scalar one returns its value; a table-valued one fills the temp table intoTemp.</summary>

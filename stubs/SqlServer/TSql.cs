@@ -1371,7 +1371,7 @@ namespace SqlServerStub
                 case "ERROR_SEVERITY": case "ERROR_STATE": type = "int"; return "16";
                 case "FULLTEXTSERVICEPROPERTY": case "SERVERPROPERTY": case "DATABASEPROPERTYEX": type = "int"; return "0";
             }
-            if (udf != null || db.IsFunction(name)) { type = null; return "tsql_udf(" + Lit(udf ?? name) + (a.Count > 0 ? ", " : "") + string.Join(", ", a) + ")"; }
+            if (udf != null || db.IsFunction(name)) { type = db.FunctionType(udf ?? name); return "tsql_udf(" + Lit(udf ?? name) + (a.Count > 0 ? ", " : "") + string.Join(", ", a) + ")"; }
             throw new SqlError(195, "'" + name + "' is not a recognized built-in function name.");
         }
     }

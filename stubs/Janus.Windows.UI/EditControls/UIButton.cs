@@ -59,5 +59,10 @@ namespace Janus.Windows.EditControls
 
     public class UIProgressBar : ProgressBar
     {
+        // the callers' designers give it a transparent background, as the Janus bar takes one
+        public UIProgressBar()
+        {
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
+        }
     }
 }
