@@ -95,21 +95,27 @@ Partial Public Class PropertyForm
         If Val(prop.PropertyMainContactABookUC_FK & "") <> 0 Then cmbMainContact.SetComboSelectionValue(prop.PropertyMainContactABookUC_FK)
         Me.Text = "Property - " & txtFileAsName.Text
 
+        ' The dialogs compare their totals with these boxes through Val, so each holds a number.
         With prop.PropertyFinancial
-            txtAdditionalRentalIncome.Value = .PropertyFinancialsAdditionalRentalIncome & ""
-            txtOtherIncome.Value = .PropertyFinancialsOtherIncome & ""
-            txtROIClosingCostDollars.Value = .PropertyFinancialsROI_ClosingCostDollars & ""
-            txtReplacementReserve.Value = .PropertyFinancialsReserveExpenses & ""
+            txtAdditionalRentalIncome.Value = CDec(Val(.PropertyFinancialsAdditionalRentalIncome & ""))
+            txtOtherIncome.Value = CDec(Val(.PropertyFinancialsOtherIncome & ""))
+            txtROIClosingCostDollars.Value = CDec(Val(.PropertyFinancialsROI_ClosingCostDollars & ""))
+            txtReplacementReserve.Value = CDec(Val(.PropertyFinancialsReserveExpenses & ""))
         End With
 
         rentrollcoldatatable = RentRollToDataTable(prop.RentRollCollection)
         ExpenseColDataTable = ExpensesToDataTable(prop.ExpensesCollection)
         AddIncomeColDataTable = AddIncomeToDataTable(prop.AddIncomeCollection)
         ClosingCostsColDataTable = ClosingCostsToDataTable(prop.ClosingCostsCollection)
-        gexRentRoll.DataSource = rentrollcoldatatable
-        gexExpenses.DataSource = ExpenseColDataTable
+        FillGridExWithDataTable(gexRentRoll, rentrollcoldatatable, True, False, True, False, False, False)
+        FillGridExWithDataTable(gexExpenses, ExpenseColDataTable, True, False, True, False, False, False)
         txtTotalRentRoll.Value = SumColumn(rentrollcoldatatable, "Annual Rent")
-        txtTotalRentalIncome.Value = Val(txtTotalRentRoll.Value & "") + Val(txtAdditionalRentalIncome.Value & "")
+        ' The stored rental income may have been entered in a calculator without a rent roll.
+        If (prop.PropertyFinancial.PropertyFinancialsRentalIncome & "") <> "" Then
+            txtTotalRentalIncome.Value = CDec(Val(prop.PropertyFinancial.PropertyFinancialsRentalIncome))
+        Else
+            txtTotalRentalIncome.Value = Val(txtTotalRentRoll.Value & "") + Val(txtAdditionalRentalIncome.Value & "")
+        End If
         txtTotalCurrentExpenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent)
         txtTotalCurrentMinus1Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent1)
         txtTotalCurrentMinus2Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent2)
@@ -225,7 +231,8 @@ Partial Public Class PropertyForm
     End Function
 
     ''' <summary>
-    ''' One row per expense, one column per year under the year's caption. The captions come from
+    ''' One row per expense, one column per year under the year's caption, as the collection pairs
+    ''' them (Curr the latest year, ColA the one before, ColB two before). The captions come from
     ''' the stored years, or the current year and the two before it when none is stored.
     ''' </summary>
     Private Function ExpensesToDataTable(ByVal col As ZallaLix.clsExpensesCollection) As DataTable
@@ -238,8 +245,8 @@ Partial Public Class PropertyForm
         ExpColCurrent2 = CStr(Now.Year - 2)
         If col.Count > 0 AndAlso (col.Item(0).ExpensesYearCurr & "") <> "" Then
             ExpColCurrent = col.Item(0).ExpensesYearCurr
-            ExpColCurrent1 = col.Item(0).ExpensesYearColB
-            ExpColCurrent2 = col.Item(0).ExpensesYearColA
+            ExpColCurrent1 = col.Item(0).ExpensesYearColA
+            ExpColCurrent2 = col.Item(0).ExpensesYearColB
         End If
 
         dt.Columns.Add("Hidden_ExpenseUC", GetType(String))
@@ -249,16 +256,18 @@ Partial Public Class PropertyForm
         dt.Columns.Add(ExpColCurrent1, GetType(Decimal))
         dt.Columns.Add(ExpColCurrent, GetType(Decimal))
         dt.Columns.Add("Comments", GetType(String))
+        dt.Columns.Add("Hidden_MarkToSave", GetType(Boolean))
 
         For Each ex In col
             row = dt.NewRow
             row("Hidden_ExpenseUC") = ex.ExpensesUC
             row("Hidden_ExpensePropertyUC_FK") = ex.ExpensesPropertyUC_FK
             row("Expense") = ex.ExpensesName
-            row(ExpColCurrent2) = ToCell(ex.ExpensesAmountColA, False)
-            row(ExpColCurrent1) = ToCell(ex.ExpensesAmountColB, False)
+            row(ExpColCurrent1) = ToCell(ex.ExpensesAmountColA, False)
+            row(ExpColCurrent2) = ToCell(ex.ExpensesAmountColB, False)
             row(ExpColCurrent) = ToCell(ex.ExpensesAmountCurr, False)
             row("Comments") = ex.ExpensesComments
+            row("Hidden_MarkToSave") = False
             dt.Rows.Add(row)
         Next
         dt.AcceptChanges()
@@ -278,12 +287,13 @@ Partial Public Class PropertyForm
             ex = New ZallaLix.clsExpenses
             ex.ExpensesUC = row("Hidden_ExpenseUC") & ""
             ex.ExpensesName = row("Expense") & ""
-            ex.ExpensesAmountColA = row(ExpColCurrent2) & ""
-            ex.ExpensesAmountColB = row(ExpColCurrent1) & ""
+            ex.ExpensesAmountColA = row(ExpColCurrent1) & ""
+            ex.ExpensesAmountColB = row(ExpColCurrent2) & ""
             ex.ExpensesAmountCurr = row(ExpColCurrent) & ""
-            ex.ExpensesYearColA = ExpColCurrent2
-            ex.ExpensesYearColB = ExpColCurrent1
-            ex.ExpensesYearCurr = ExpColCurrent
+            ex.ExpensesYearColA = ExpColCurrent1
+            ex.ExpensesYearColB = ExpColCurrent2
+            ' A year rolled in ExpenseForm is captioned "Current"; it is the year after the last.
+            ex.ExpensesYearCurr = IIf(IsNumeric(ExpColCurrent), ExpColCurrent, CStr(Val(ExpColCurrent1) + 1))
             ex.ExpensesComments = row("Comments") & ""
             For Each o As ZallaLix.clsExpenses In old
                 If ex.ExpensesUC <> "" AndAlso o.ExpensesUC = ex.ExpensesUC AndAlso o.ExpensesYearCurr = ex.ExpensesYearCurr Then
@@ -457,10 +467,10 @@ Partial Public Class PropertyForm
         prop.PropertyMainContactABookUC_FK = cmbMainContact.GetComboSelectionValue()
 
         With prop.PropertyFinancial
-            .PropertyFinancialsRentalIncome = txtTotalRentRoll.Value & ""
+            ' The rental income the calculators read is the total RentRollForm hands back.
+            .PropertyFinancialsRentalIncome = txtTotalRentalIncome.Value & ""
             .PropertyFinancialsAdditionalRentalIncome = txtAdditionalRentalIncome.Value & ""
             .PropertyFinancialsOtherIncome = txtOtherIncome.Value & ""
-            .PropertyFinancialsTotalExpenses = txtTotalCurrentExpenses.Value & ""
             .PropertyFinancialsROI_ClosingCostDollars = txtROIClosingCostDollars.Value & ""
             .PropertyFinancialsReserveExpenses = txtReplacementReserve.Value & ""
             .MarkToSave = True
