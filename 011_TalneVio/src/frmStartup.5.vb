@@ -421,7 +421,7 @@ Partial Public Class frmStartup
             'if this is validation without a license then they did not choose to
             'enter their license via online or manually
             pnRegistration.Visible = False
-            pnManualActivation.Visible = False
+            pnUserInfo.Visible = False
             pnWelcome.Visible = False
             pnCompanyInfo.Visible = True
             pnCompanyInfo.Show()
