@@ -364,11 +364,15 @@ Public Class DealProceduresTests
         Assert.Equal(0, expenses.GetExpensesCollection(prop, "2024", "2026").Count)
 
         Dim rolls As New SYSATRARentRoll(Company, App)
+        ' As the property window saves it: a new row becomes a unit property under the property.
         Dim r As New clsRentRoll
-        r.RentRollPropertyUC_FK = CStr(prop)
         r.RentRollUnitNumber = "4B"
         r.RentRollMonthlyRent = "2100"
-        rolls.SaveRentRoll(r)
+        r.MarkToSave = True
+        Dim rollCol As New clsRentRollCollection
+        rollCol.Add(r)
+        rolls.SaveRentRollCollection(prop, rollCol, New SYSATRAProperty(Company, App).GetProperty(prop))
+        Assert.NotEqual(CStr(prop), r.RentRollPropertyUC_FK)
         r.RentRollMonthlyRent = "2200"
         rolls.SaveRentRoll(r)
         Assert.Equal(2200D, CDec(rolls.GetRentRoll(CLng(r.RentRollUC)).RentRollMonthlyRent))

@@ -1867,7 +1867,9 @@ CREATE PROCEDURE usp_GetRentRollsOnProperty
 	@PropertyUC int
 AS
 SELECT R.*, P.PropertyClassificationUC_FK FROM tblRentRoll R LEFT JOIN tblProperty P ON P.PropertyUC = R.RentRollPropertyUC_FK
-WHERE R.RentRollPropertyUC_FK = @PropertyUC ORDER BY R.RentRollUnitNumber, R.RentRollUC
+WHERE R.RentRollPropertyUC_FK = @PropertyUC
+	OR R.RentRollPropertyUC_FK IN (SELECT CAST(H.ChildProperty AS int) FROM tblPropertyHierarchy H WHERE H.ParentProperty = CAST(@PropertyUC AS varchar(20)))
+ORDER BY R.RentRollUnitNumber, R.RentRollUC
 GO
 
 CREATE PROCEDURE usp_DeleteRentRoll
