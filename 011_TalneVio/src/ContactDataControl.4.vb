@@ -118,6 +118,8 @@ Partial Public Class ContactDataControl
     ''' and its label the slot's name, and the phone menus mark every slot that holds a number.
     ''' </summary>
     Public Sub ListPhoneNumbers()
+        ' The phone boxes are set up (PrepareForm) when a contact is loaded; before that there is nothing to list.
+        If TextPhoneCollection Is Nothing Then Exit Sub
         Dim layout() As String = Nothing
         If TypeOf Me.myContact Is ZallaLix.clsAddressBookIndividual Then
             layout = Split(CType(Me.myContact, ZallaLix.clsAddressBookIndividual).PhoneLayout, ",")

@@ -51,6 +51,17 @@ Public Class DocumentControl
             gexDocuments.DataSource = Nothing
             Exit Sub
         End If
+        If mTableUC = FenriLio.Enums.eTables.eLogosTable Then
+            ' The logos are the documents of the logos table, no one's record: the user's document list
+            ' (GetDocumentsForUser) restricts by the contact, property and deal tables only.
+            Dim db As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+            db.SQL = "SELECT DocumentUC AS HiddenUC, DocumentPath AS HiddenDocumentPath, DocumentDescription AS [Description] FROM tblDocuments WHERE DocumentTableUC_FK = @TableUC AND DocumentType = @DocumentType AND DocumentDeleted = 0 ORDER BY DocumentUC"
+            db.InitializeCommand()
+            db.AddParameter("@TableUC", SqlDbType.Int, 4, CInt(mTableUC))
+            db.AddParameter("@DocumentType", SqlDbType.Int, 4, CInt(mDocumentType))
+            TalneVio.Global.Functions.GridEx.FillGridExWithDataTable(gexDocuments, db.GetDataTable(), True, False, True, False, False, False)
+            Exit Sub
+        End If
         dt = objDocuments.GetDocumentsForUser(FenriLio.PublicVariables.IdsForAllContactsLists, FenriLio.PublicVariables.UcsForAllPropsDealsLists, mTableUC, mDocumentType, True, True, TalneVioApp.CanApprove, mUniqueCode)
         TalneVio.Global.Functions.GridEx.FillGridExWithDataTable(gexDocuments, dt, True, False, True, False, False, False)
     End Sub

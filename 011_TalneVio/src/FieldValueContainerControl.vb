@@ -46,7 +46,7 @@ Public Class FieldValueContainerControl
     End Sub
 
     Private Sub LoadFields(ByVal classifications As String())
-        Dim where As String = "CustomAttributeFieldClassificationUC_FK IS NULL"
+        Dim where As String = "CAT.CustomAttributeFieldClassificationUC_FK IS NULL"
         Dim c As String
         Dim n As Integer
         Dim dt As DataTable
@@ -59,7 +59,7 @@ Public Class FieldValueContainerControl
         pnlFields.Controls.Clear()
         If Not classifications Is Nothing Then
             For n = 0 To UBound(classifications)
-                If Trim(classifications(n)) <> "" Then where = where & " OR CustomAttributeFieldClassificationUC_FK=@Class" & n
+                If Trim(classifications(n)) <> "" Then where = where & " OR CAT.CustomAttributeFieldClassificationUC_FK=@Class" & n
             Next
         End If
         D.SQL = "SELECT CAF.CustomAttributeFieldUC, CAF.CustomAttributeFieldName, MIN(CAT.CustomAttributeFieldOrder) AS FieldOrder " & _

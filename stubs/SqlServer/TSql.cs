@@ -990,9 +990,9 @@ namespace SqlServerStub
                         string asg = null, alias = null;
                         if (Cur.K == K.Var && Peek().K == K.Op && Peek().S == "=") { asg = Cur.S.ToLowerInvariant(); p += 2; }
                         else if ((Cur.K == K.Id && (Cur.Quoted || !Reserved.Contains(Cur.U)) || Cur.K == K.Str) && Peek().K == K.Op && Peek().S == "=") { alias = Cur.S; p += 2; }
-                        string ty, e;
+                        string ty, e, starOf = null;
                         if (IsOp("*")) { p++; e = "*"; ty = "*"; }
-                        else if (Cur.K == K.Id && Peek().K == K.Op && Peek().S == "." && Peek(2).K == K.Op && Peek(2).S == "*") { e = Q(Cur.S) + ".*"; p += 3; ty = "*"; }
+                        else if (Cur.K == K.Id && Peek().K == K.Op && Peek().S == "." && Peek(2).K == K.Op && Peek(2).S == "*") { starOf = Cur.S; e = Q(Cur.S) + ".*"; p += 3; ty = "*"; }
                         else e = Expr(out ty);
                         if (alias == null)
                         {
@@ -1002,7 +1002,7 @@ namespace SqlServerStub
                         sb.Append(e);
                         if (alias != null) sb.Append(" AS " + Q(alias));
                         else if (ty != "*" && !IsColumnRef(e)) sb.Append(" AS \"\"");
-                        if (firstSelect) { if (types != null) types.Add(ty); if (assign != null) assign.Add(asg); }
+                        if (firstSelect) { if (types != null) types.AddRange(StarTypes(ty, starOf) ?? new List<string> { ty }); if (assign != null) assign.Add(asg); }
                     } while (AcceptOp(","));
                     if (Accept("INTO")) { into = TableNameRaw(out bool tmp); }
                     if (Accept("FROM")) sb.Append(" FROM " + FromSql(FromItems()));
@@ -1028,6 +1028,16 @@ namespace SqlServerStub
             if (Is("FOR") && (Peek().U == "BROWSE" || Peek().U == "XML")) throw new SqlError(40000, "FOR " + Peek().S + " is not supported by this server.");
             if (Accept("OPTION")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
             return sb.ToString();
+        }
+
+        // The types of the columns a star stands for, where every table or view it covers is known (the only
+        // source of a view's computed columns' types, which SQLite does not report).
+        List<string> StarTypes(string ty, string of)
+        {
+            if (ty != "*") return null;
+            var tables = scope.Where(s => of == null || s.Key.Equals(of, StringComparison.OrdinalIgnoreCase)).Select(s => db.Columns(s.Value)).ToList();
+            if (tables.Count == 0 || tables.Any(c => c == null)) return null;
+            return tables.SelectMany(c => c.Select(x => x.Type == "" ? null : x.Type)).ToList();
         }
 
         // the tables of this SELECT's FROM, read ahead so that the select list's column types resolve
