@@ -107,12 +107,7 @@ Public Class EventHandlerTests
     ' listed by the search that runs on Load.
     <Fact>
     Public Sub DealSearchRunsOnLoadAndListsTheDatabasesProperties()
-        UseStandIn()
-        ZallaLix.Global.PublicVariables.AdminSettings = (New SRBusinessLogic.SRBLAdmin).GetAdminSettings()
-        Dim userID As String = "s" & New Random().Next(100000, 999999)
-        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Sam", .LastName = "Search", .WhoEntered = userID}
-        Assert.True((New SRBusinessLogic.SRBLUserSecurity).CreateUser(userID, "secret", "Admin", contact, True, "", "", Nothing))
-        Assert.True(TalneVio.Global.Functions.Misc.LoginTasks(userID))
+        Dim userID As String = WindowsOpenTests.LogIn()
         Dim name As String = "Search test " & userID
         Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(New ZallaLix.clsProperty With {.PropertyFileAsName = name}))
 
