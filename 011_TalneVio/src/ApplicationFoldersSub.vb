@@ -152,6 +152,13 @@ Public Class TransactionsFolder
     Private Const cFolderName As String = "Transactions"
 #End Region
 
+    Public Sub New()
+        MyBase.New()
+        mFolderName = cFolderName
+        mFolderEntity = cFolderEntity
+        mSupportedFeatures = FolderFeatures.NewItem
+    End Sub
+
 #Region "Overridden Methods and Properties"
     Protected Overrides Function GetTypeOfView(ByVal viewType As ContentViewType) As System.Type
         Select Case viewtype

@@ -14,6 +14,12 @@ Public Class PropertiesFolder
     Private Const cFolderEntity As String = "Property"
     Private Const cFolderName As String = "Properties"
 
+    Public Sub New()
+        MyBase.New()
+        mFolderName = cFolderName
+        mFolderEntity = cFolderEntity
+        mSupportedFeatures = FolderFeatures.NewItem
+    End Sub
 
     Protected Overrides Function GetTypeOfView(ByVal viewType As ContentViewType) As System.Type
         Select Case viewType
