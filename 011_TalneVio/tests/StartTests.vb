@@ -134,6 +134,8 @@ Public Class StartTests
         Assert.Equal(DialogResult.OK, restart.DialogResult)
         Assert.Equal("ann", FenriLio.PublicVariables.CurrentUserID)
         Assert.Equal("Ann", ZallaLix.Global.PublicVariables.CurrentUserContactInfo.FirstName)
+        login.Dispose()
+        restart.Dispose()
     End Sub
 
     ' The names of the windows on the display (Xlib), as a user sees their titles.
