@@ -16,15 +16,21 @@ Public Class GridEXView
     End Sub
 
     ''' <summary>
-    ''' One folder view per layout the view's grid defines, named by the layout's description.
+    ''' One folder view per layout the view's grid defines, child layouts included (the To Do
+    ''' view's Current, Overdue and Completed under All), named by the layout's description.
     ''' </summary>
     Public Overrides Function GetDefinedViews() As FolderView()
         Dim views As New List(Of FolderView)
-        For Each layout As GridEXLayout In GridEX.Layouts
-            views.Add(New FolderView(layout.Description, ContentViewType.GridView, layout.Key))
-        Next
+        AddDefinedViews(GridEX.Layouts, views)
         Return views.ToArray
     End Function
+
+    Private Shared Sub AddDefinedViews(ByVal layouts As GridEXLayoutCollection, ByVal views As List(Of FolderView))
+        For Each layout As GridEXLayout In layouts
+            views.Add(New FolderView(layout.Description, ContentViewType.GridView, layout.Key))
+            AddDefinedViews(layout.ChildLayouts, views)
+        Next
+    End Sub
 
     ''' <summary>
     ''' Views override this to react to a new selection; the base raises CurrentItemChanged.

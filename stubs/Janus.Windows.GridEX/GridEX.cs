@@ -104,7 +104,7 @@ namespace Janus.Windows.GridEX
         public event RowActionEventHandler RowEditCanceled;
         public event RowActionCancelEventHandler DeletingRecord;
 
-        private void OnSelectionChanged(EventArgs e) => SelectionChanged?.Invoke(this, e);
+        private void OnSelectionChanged(EventArgs e) { PushPosition(); SelectionChanged?.Invoke(this, e); }
         private void OnFormattingRow(RowLoadEventArgs e) => FormattingRow?.Invoke(this, e);
         #endregion
 
@@ -396,6 +396,17 @@ namespace Janus.Windows.GridEX
                 foreach (int p in selected) if (p < view.RowCount) view.Rows[p].Selected = true;
             }
             finally { syncing = false; }
+        }
+
+        /// <summary>Moves the position of the bound list (its CurrencyManager, which the controls bound to the same data follow) to the current record.
+        /// Only on a form: asked earlier, a container would make a binding context of its own and keep it.</summary>
+        private void PushPosition()
+        {
+            var item = GetRow()?.DataRow;
+            if (item == null || list == null || FindForm() == null || !(BindingContext[dataSource, dataMember] is CurrencyManager cm)) return;
+            var row = (item as DataRowView)?.Row;
+            for (int i = 0; i < cm.Count; i++)
+                if (Equals(cm.List[i], item) || (row != null && (cm.List[i] as DataRowView)?.Row == row)) { cm.Position = i; return; }
         }
 
         private void View_SelectionChanged(object sender, EventArgs e)

@@ -1,0 +1,57 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' The folder lists of the main window (issue 10): a GridEX view as the program joins it.
+''' </summary>
+Public Class GridViewTests
+
+    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing)
+    End Function
+
+    ' The Contacts folder lists the database's contacts; moving the current row moves the reading
+    ' pane to that contact. The To Do folder's view saved in the layout file comes back in a new
+    ' folder with the columns, widths and sort of its layout.
+    <Fact>
+    Public Sub ContactsListFollowsTheCurrentRowAndAFoldersSavedLayoutComesBack()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim ucs As New List(Of Integer)
+        For Each name As String In {"Grid A " & userID, "Grid B " & userID}
+            ucs.Add((New SRBusinessLogic.SRBLAddressBook).SaveContactInfo("", New ZallaLix.clsAddressBookCompany With {.CompanyName = name, .FileAs = name}))
+        Next
+        WindowsOpenTests.WithMainWindow()
+        Dim main As MainForm = TalneVioApp.MainForm
+        main.CurrentFolder = TalneVioApp.RootFolder.ContactsFolder
+        Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, ContactsGridEXView).GridEX
+        Dim rows As List(Of Janus.Windows.GridEX.GridEXRow) = grid.GetRows().Where(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).ToList()
+        Dim b As Janus.Windows.GridEX.GridEXRow = rows.Single(Function(r) r.Cells("ABookFileAs").Text = "Grid B " & userID)
+        Assert.Equal(CStr(ucs(1)), b.Cells("ABookUniqueCode").Text)
+
+        grid.Row = rows.Single(Function(r) r.Cells("ABookFileAs").Text = "Grid A " & userID).Position
+        grid.Row = b.Position
+        Assert.Equal(CStr(ucs(1)), CType(Member(main.CurrentFolder.PreviewControl, "txtHoldUniqueCode"), Control).Text)
+
+        ' The layout file (SRApp.nws) keeps the To Do folder on its Completed view.
+        For Each done As Boolean In {True, False}
+            Dim uc As Integer = (New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblToDoItems", "ToDoItemUC", "", 0, False)
+            Call (New SRBusinessLogic.SRBLToDos).SaveTodo(New ZallaLix.clsToDos With {.ToDoItemUC = uc, .Subject = "Grid " & done & " " & userID, .Completed = done, .WhoEntered = userID, .RelatedUsers = userID}, True)
+        Next
+        Dim folderViews As ConfigDataSet.FolderViewsDataTable = TalneVioApp.ConfigDataSet.FolderViews
+        If folderViews.FindByFolderName("To Do") Is Nothing Then folderViews.Rows.Add("To Do")
+        folderViews.FindByFolderName("To Do").LayoutName = "Completed"
+        Dim toDo As New ToDoFolder
+        main.CurrentFolder = toDo
+        grid = CType(toDo.CurrentContentView, ToDoGridEXView).GridEX
+        Assert.Equal("Completed", grid.CurrentLayout.Key)
+        Assert.Equal({"Grid True " & userID}, grid.GetRows().Select(Function(r) r.Cells("Subject").Text).Where(Function(t) t.EndsWith(userID)))
+        Dim shown As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+        Assert.Equal({"Icon", "Completed", "DueDateTime", "Subject", "Notes", "AppointmentCategory", "Priority"}, shown.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
+        Assert.Equal(140, shown.Columns("Notes").Width)
+        Assert.Equal(SortOrder.Ascending, shown.Columns("AppointmentCategory").HeaderCell.SortGlyphDirection)
+        Dim saved As New ConfigDataSet.FolderViewsDataTable
+        toDo.SaveViewSettings(saved)
+        Assert.Equal("Completed", saved.FindByFolderName("To Do").LayoutName)
+    End Sub
+
+End Class
