@@ -1,0 +1,32 @@
+Imports System.IO
+Imports Xunit
+Imports SRBusinessLogic
+
+''' <summary>
+''' Documents made from Word templates (issue 23) against the Word stand-in and the installed database.
+''' </summary>
+Public Class SRBLDocumentFromTemplateCreationTests
+
+    ' A contact's letter: the template's field codes are filled with the contact's names, the document is
+    ' saved under the template's folder and file name with the contact's number, and registered on the contact.
+    <Fact>
+    Public Sub TemplateFilledForAContactIsSavedWithItsValues()
+        SRBLCommissionsTests.UseStandIn()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(dir & "\Letter.dot", "Dear <</first name/>> <</Last Name/>>," & vbCrLf & "Sincerely")
+        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Nora", .LastName = "Quill", .FileAs = "Quill, Nora"}
+        Dim contactUC As Integer = (New SRBLAddressBook).SaveContactInfo("", contact)
+        Dim template As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplatePath = "Letter.dot", .DocTemplateDescription = "Letter",
+            .DocTemplateTableUC_FK = CStr(FenriLio.Enums.eTables.eContactTable), .DocTemplateIsCreatable = "True", .DocTemplateCreateUseCodes = "True",
+            .DocTemplateCreateDirectory = "Letters", .DocTemplateCreateFileName = "Letter.doc", .DocTemplateCreateDescription = "Letter",
+            .DocTemplateCreateAllowMoreThanOneCopy = "True", .DocTemplateCreateMergedLabelDocument = "False"}
+        Assert.True((New SRBLDocTemplate).SaveDocTemplate(template))
+
+        Dim creation As New SRBLDocumentFromTemplateCreation
+        Assert.True(creation.NewDocumentFromTemplate("agent", dir, dir, CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable,
+            CStr(contactUC), "Letter to Nora", True, False, False))
+        Assert.Equal("Dear Nora Quill," & vbCrLf & "Sincerely", File.ReadAllText(dir & "\Letters\Letter" & contactUC & ".doc"))
+        Assert.Equal(1L, creation.NumCopiesOfCreatedTemplateOnRecord(CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable, contactUC))
+    End Sub
+End Class
