@@ -1110,13 +1110,13 @@ namespace Janus.Windows.Schedule
 			// adh stays false for the whole load and becomes true only after AppointmentsLoaded
 			// has been raised.
 			adh = false;
-            air = overwriteFields;
+            serializeFields = overwriteFields;
 			// The data source is detached before the stream is read.
 			this.DataSource = null;
 
 			// When overwriteFields is true, the current fields are dropped so those in the stream
 			// replace them. When it is false the existing fields are kept.
-			if(air)
+			if(serializeFields)
 				fields.Clear();
  
             JanusLayoutReader reader = JanusLayoutReader.FromStream(stream);

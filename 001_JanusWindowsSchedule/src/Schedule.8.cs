@@ -376,7 +376,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public bool ShouldSerializeDesignTimeLayout()
         {
-			if(this.dataColumns.Count > 0) 
+			if(this.fields.Count > 0) 
 			{ 
 				// Each kind of content forces serialization only when it exists and there is
 				// either no current layout or a current layout whose persistence settings lack the
@@ -397,7 +397,7 @@ namespace Janus.Windows.Schedule
 					return true;
 			}
 			
-			if(this.conditionalFilter != null) 				
+			if(this.filterCondition != null) 				
 			{ 
 				if (this.currentLayout == null || (this.currentLayout.PersistenceMode & PersistenceMode.FilterCondition) == PersistenceMode.None)
 					return true;

@@ -102,8 +102,6 @@ namespace Janus.Windows.Schedule
 		private PendingRecurringDeletion deletingRecAppointment;
 		private ScheduleRowScroller rowScroller = new ScheduleRowScroller();
 		private object scrollState;
-		private ArrayList dataColumns = new ArrayList();
-		private ScheduleFilterCondition conditionalFilter;
 		private IDisposable afk;
 		internal ScheduleAppointment RecurrentToBeDeleted;
 		internal bool IgnoreCollectionChange;

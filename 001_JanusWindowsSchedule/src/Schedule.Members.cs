@@ -240,12 +240,11 @@ namespace Janus.Windows.Schedule
 		private static readonly object EventSortReseted = new object();
 
 		/// <summary>The layout key of the layout the designer keeps as the standard one.</summary>
-		internal const string DesignTimeStandardLayoutKey = "DesignTimeStandardLayout";
+		internal const string DesignTimeStandardLayoutKey = "ScheduleLayoutData";
 
 		private DayViewHeaderArea dayViewHeaders = new DayViewHeaderArea();
-		// Set while appointments are loaded from a stream (and then whether its fields replace the Schedule's).
+		// Set while appointments are loaded from a stream.
 		private bool adh = true;
-		private bool air;
 		// Cleared while the Schedule writes its appointments to a stream.
 		private bool adj = true;
 

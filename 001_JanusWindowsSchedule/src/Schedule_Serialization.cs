@@ -12,22 +12,22 @@ namespace Janus.Windows.Schedule
 	{
 		void Layout(JanusLayoutReader reader)
 		{
-			Layout(reader,"AppointmentFormatStyle", this.allDayAreaBackgroundStyle);
-			Layout(reader,"AppointmentOnSelectFormatStyle", this.alternatingHourBackgroundStyle);
-			Layout(reader,"AppointmentOnSelectMouseOverFormatStyle", this.alternatingMonthDaysFormatStyle);
-			Layout(reader,"AppointmentOnMouseOverFormatStyle", this.alternatingWorkingHourBackgroundStyle);
+			Layout(reader,"AllDayAreaBackgroundStyle", this.allDayAreaBackgroundStyle);
+			Layout(reader,"AlternatingHourBackgroundStyle", this.alternatingHourBackgroundStyle);
+			Layout(reader,"AlternatingMonthDaysFormatStyle", this.alternatingMonthDaysFormatStyle);
+			Layout(reader,"AlternatingWorkingHourBackgroundStyle", this.alternatingWorkingHourBackgroundStyle);
 			reader.DeserializeObject("VisualStyleAreas", this.VisualStyleAreas);
-			this.appointmentOutLineColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BorderColor", typeof(Color), SystemColors.WindowFrame);
-			Layout(reader,"CaptionFormatStyle", this.appointmentsFormatStyle);
+			this.appointmentOutLineColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "AppointmentOutLineColor", typeof(Color), SystemColors.WindowFrame);
+			Layout(reader,"AppointmentsFormatStyle", this.appointmentsFormatStyle);
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColor", typeof(Color), SystemColors.Window);
-			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BackColorDown", typeof(Color), SystemColors.Window);
-			this.dayFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "CaptionHeaderFont", typeof(Font), null);
+			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "BlendColor", typeof(Color), SystemColors.Window);
+			this.dayFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "DayFont", typeof(Font), null);
 			this.FlatBorderColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "FlatBorderColor", typeof(Color), SystemColors.ControlDark);
-			this.gridColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "ForeColor", typeof(Color), Color.Empty);
-			Layout(reader,"DayHeaderFormatStyle", this.headersFormatStyle);
-			Layout(reader,"HeaderFormatStyle", this.hourBackgroundStyle);
-			Layout(reader,"MonthHeaderFormatStyle", this.monthDaysFormatStyle);
-			this.monthFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthHeaderFont", typeof(Font), null);
+			this.gridColor = (Color)JanusLayoutReader.GetPropertyValue(reader, "GridLineColor", typeof(Color), Color.Empty);
+			Layout(reader,"HeadersFormatStyle", this.headersFormatStyle);
+			Layout(reader,"HourBackgroundStyle", this.hourBackgroundStyle);
+			Layout(reader,"MonthDaysFormatStyle", this.monthDaysFormatStyle);
+			this.monthFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "MonthFont", typeof(Font), null);
 			reader.DeserializeObject("ToolTipFormatStyle", this.ToolTipFormatStyle);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.selectedFormatStyle);
 			Layout(reader,"ᒼᓎᓕᓎᓌᓝᓎᓍᒲᓗᓊᓌᓝᓒᓟᓎᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ", this.selectedInactiveFormatStyle);
@@ -35,18 +35,18 @@ namespace Janus.Windows.Schedule
 			Layout(reader,"ᓀᓎᓎᓔᒭᓊᓢᓜᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.weekDaysBackgroundStyle);
 			this.weekFont = (Font)JanusLayoutReader.GetPropertyValue(reader, "ᓀᓎᓎᓔᒯᓘᓗᓝ", typeof(Font), null);
 			Layout(reader,"ᓀᓘᓛᓔᓒᓗᓐᒱᓘᓞᓛᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒼᓝᓢᓕᓎ", this.workingHourBackgroundStyle);
-			this.defaultAlpha = (int)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlpha", typeof(int), 255);
-			this.defaultAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageColorMatrixAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
-			this.defaultBackColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
-			this.defaultForeColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "WatermarkImageMatrixBackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
+			this.defaultAlpha = (int)JanusLayoutReader.GetPropertyValue(reader, "BackgroundAlpha", typeof(int), 255);
+			this.defaultAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundAlphaMode", typeof(AlphaMode), AlphaMode.Opaque);
+			this.defaultBackColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "BackColorBlendAlpha", typeof(AlphaMode), AlphaMode.Empty);
+			this.defaultForeColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(reader, "BlendColorAlpha", typeof(AlphaMode), AlphaMode.Empty);
 			this.BackgroundImage = (Image)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImage", typeof(Image), null);
 			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(reader, "BackgroundImageDrawMode", typeof(ImageDrawMode), ImageDrawMode.Stretched);
 			this.BorderStyle = (BorderStyle)JanusLayoutReader.GetPropertyValue(reader, "BorderStyle", typeof(BorderStyle), Janus.Windows.Schedule.BorderStyle.SunkenLight3D);
 			this.clockStyle = (ClockStyle)JanusLayoutReader.GetPropertyValue(reader, "ClockStyle", typeof(ClockStyle), Janus.Windows.Schedule.ClockStyle.Enhanced);
-			this.flatBorderAlpha = (float)JanusLayoutReader.GetPropertyValue(reader, "ConnectionsLineWidth", typeof(float), 0f);
-			this.appearance = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "DayHeadersAppearance", typeof(Appearance), Appearance.Light3D);
-			this.autoNavigate = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawWorkingHours", typeof(bool), true);
-			this.showAllDayArea = (bool)JanusLayoutReader.GetPropertyValue(reader, "DrawCaptionHeader", typeof(bool), true);
+			this.flatBorderAlpha = (float)JanusLayoutReader.GetPropertyValue(reader, "FlatBorderAlpha", typeof(float), 0f);
+			this.appearance = (Appearance)JanusLayoutReader.GetPropertyValue(reader, "Appearance", typeof(Appearance), Appearance.Light3D);
+			this.autoNavigate = (bool)JanusLayoutReader.GetPropertyValue(reader, "AutoNavigate", typeof(bool), true);
+			this.showAllDayArea = (bool)JanusLayoutReader.GetPropertyValue(reader, "ColorDate", typeof(bool), true);
 			this.ThemedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader, "ThemedAreas", typeof(ThemedArea), ThemedArea.All);
 			this.View = (ScheduleView)JanusLayoutReader.GetPropertyValue(reader, "View", typeof(ScheduleView), ScheduleView.DayView);
 			// Font is assigned only when one was saved, so the current font is kept otherwise.

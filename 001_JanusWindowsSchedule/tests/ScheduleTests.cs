@@ -281,6 +281,8 @@ namespace Janus.Windows.Schedule.Tests
         {
             schedule.View = ScheduleView.WeekView;
             schedule.BackColor = System.Drawing.Color.LightYellow;
+            schedule.GridLineColor = System.Drawing.Color.Tan;
+            schedule.AllDayAreaBackgroundStyle.BackColor = System.Drawing.Color.Green;
             MemoryStream ms = new MemoryStream();
             schedule.SaveLayoutFile(ms);
             Assert.True(ms.Length > 0);
@@ -294,7 +296,37 @@ namespace Janus.Windows.Schedule.Tests
                 other.LoadLayoutFile(ms);
                 Assert.Equal(System.Drawing.Color.LightYellow.ToArgb(), other.BackColor.ToArgb());
                 Assert.Equal(ScheduleView.WeekView, other.View);
+                Assert.Equal(System.Drawing.Color.Tan.ToArgb(), other.GridLineColor.ToArgb());
+                Assert.Equal(System.Drawing.Color.Green.ToArgb(), other.AllDayAreaBackgroundStyle.BackColor.ToArgb());
             }
+        }
+
+        [Fact]
+        public void DesignTimeLayoutGivesTheFieldsItHolds()
+        {
+            // The layout string as TalneVio's calendar view designer holds it.
+            ScheduleLayout layout = new ScheduleLayout();
+            layout.LayoutString = "<ScheduleLayoutData><Fields Collection=\"true\"><Field0 ID=\"ItemType\"><DataMember>ItemType</DataMember>" +
+                "<Key>ItemType</Key></Field0></Fields></ScheduleLayoutData>";
+            schedule.DesignTimeLayout = layout;
+            Assert.Equal("ItemType", schedule.Fields["ItemType"].DataMember);
+
+            Schedule other = new Schedule();
+            other.DesignTimeLayout = schedule.DesignTimeLayout;
+            Assert.Equal("ItemType", other.Fields["ItemType"].DataMember);
+        }
+
+        [Fact]
+        public void SavedAppointmentsLoadWithTheirFields()
+        {
+            schedule.Fields.Add(new ScheduleField("ItemType"));
+            MemoryStream ms = new MemoryStream();
+            schedule.SaveAppointments(ms);
+            ms.Position = 0;
+            Schedule other = new Schedule();
+            form.Controls.Add(other);
+            other.LoadAppointments(ms);
+            Assert.Equal("ItemType", other.Fields["ItemType"].DataMember);
         }
     }
 }

@@ -1,0 +1,25 @@
+Imports Xunit
+
+''' <summary>
+''' The Calendar folder (issue 28) opened in the main window after a login shows the appointments
+''' the database holds.
+''' </summary>
+Public Class CalendarFolderTests
+
+    <Fact>
+    Public Sub CalendarFolderShowsASavedAppointment()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim subject As String = "Calendar test " & Guid.NewGuid.ToString("N")
+        Dim start As Date = Date.Today.AddHours(10)
+        Call (New SRBusinessLogic.SRBLAppointment).SaveAppointment(New ZallaLix.clsAppointment With {
+            .AppointmentsUC = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblAppointments", "AppointmentsUC")), .Subject = subject, .Notes = "",
+            .StartDateTime = CStr(start), .EndDateTime = CStr(start.AddHours(1)), .WhoEntered = userID, .RelatedUsers = userID})
+
+        TalneVioApp.ab.RefreshFolders()
+        TalneVioApp.MainForm.CurrentFolder = TalneVioApp.RootFolder.CalendarFolder
+        Dim view As AppointmentsView = CType(TalneVioApp.MainForm.CurrentContentView, AppointmentsView)
+        Assert.Contains(subject, view.Schedule.GetAppointmentsFromRange(New Janus.Windows.Schedule.DateRange(Date.Today, Date.Today.AddDays(1))).Select(Function(a) a.Text))
+    End Sub
+
+End Class
