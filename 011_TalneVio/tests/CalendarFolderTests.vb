@@ -16,9 +16,10 @@ Public Class CalendarFolderTests
             .AppointmentsUC = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblAppointments", "AppointmentsUC")), .Subject = subject, .Notes = "",
             .StartDateTime = CStr(start), .EndDateTime = CStr(start.AddHours(1)), .WhoEntered = userID, .RelatedUsers = userID})
 
-        TalneVioApp.ab.RefreshFolders()
-        TalneVioApp.MainForm.CurrentFolder = TalneVioApp.RootFolder.CalendarFolder
-        Dim view As AppointmentsView = CType(TalneVioApp.MainForm.CurrentContentView, AppointmentsView)
+        ' A folder of its own, so that the one the main window may have loaded already is not reused.
+        Dim calendar As New CalendarFolder
+        TalneVioApp.MainForm.CurrentFolder = calendar
+        Dim view As AppointmentsView = CType(calendar.CurrentContentView, AppointmentsView)
         Assert.Contains(subject, view.Schedule.GetAppointmentsFromRange(New Janus.Windows.Schedule.DateRange(Date.Today, Date.Today.AddDays(1))).Select(Function(a) a.Text))
     End Sub
 
