@@ -9,7 +9,7 @@ Imports Xunit
 Public Class EventHandlerTests
 
     ' A control of a window by its field name (the designer declares them Friend).
-    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
+    Friend Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
         Return owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing)
     End Function
 
@@ -17,12 +17,12 @@ Public Class EventHandlerTests
         GetType(Control).GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
-    Private Shared Sub Click(ByVal owner As Object, ByVal button As String)
+    Friend Shared Sub Click(ByVal owner As Object, ByVal button As String)
         Raise(CType(Member(owner, button), Control), "Click", EventArgs.Empty)
     End Sub
 
     ' A modal warning the program shows is closed, as the user would close it.
-    Private Shared Sub WithWarningsClosed(ByVal run As Action)
+    Friend Shared Sub WithWarningsClosed(ByVal run As Action)
         Dim closer As New Timer With {.Interval = 200}
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
