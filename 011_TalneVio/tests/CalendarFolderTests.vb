@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The Calendar folder (issue 28) opened in the main window after a login shows the appointments
-''' the database holds.
+''' the database holds, and its toolbar's commands reach the view's CommandClick by key (issue 11).
 ''' </summary>
 Public Class CalendarFolderTests
 
@@ -21,6 +21,13 @@ Public Class CalendarFolderTests
         TalneVioApp.MainForm.CurrentFolder = calendar
         Dim view As AppointmentsView = CType(calendar.CurrentContentView, AppointmentsView)
         Assert.Contains(subject, view.Schedule.GetAppointmentsFromRange(New Janus.Windows.Schedule.DateRange(Date.Today, Date.Today.AddDays(1))).Select(Function(a) a.Text))
+
+        ' The view's Month button: the view's CommandClick takes its command's key, shows the month
+        ' and checks the button.
+        Dim month As ToolStripButton = CType(EventHandlerTests.Member(view, "UiCommandBar1"), ToolStrip).Items.OfType(Of ToolStripButton)().Single(Function(b) b.Text = "Month")
+        month.PerformClick()
+        Assert.Equal(Janus.Windows.Schedule.ScheduleView.Month, view.Schedule.View)
+        Assert.True(month.Checked)
     End Sub
 
 End Class
