@@ -29,17 +29,17 @@ Public Class StartTests
         ZallaLix.Global.PublicVariables.AdminSettings = (New SRBusinessLogic.SRBLAdmin).GetAdminSettings()
     End Sub
 
-    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Control
+    Friend Shared Function Member(ByVal owner As Object, ByVal name As String) As Control
         Return CType(owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing), Control)
     End Function
 
-    Private Shared Sub Click(ByVal owner As Object, ByVal button As String)
+    Friend Shared Sub Click(ByVal owner As Object, ByVal button As String)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Member(owner, button), {EventArgs.Empty})
     End Sub
 
     ' Shows a window modally as the start does and plays the user on it, one step per tick; a message
     ' box shown meanwhile is read and closed (its text is kept in seen).
-    Private Shared Function Play(ByVal f As Form, ByVal seen As List(Of String), ByVal ParamArray steps() As Action) As DialogResult
+    Friend Shared Function Play(ByVal f As Form, ByVal seen As List(Of String), ByVal ParamArray steps() As Action) As DialogResult
         Dim nextStep As Integer = 0
         Dim timer As New Timer With {.Interval = 100}, closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick,
