@@ -111,55 +111,55 @@ Partial Public Class ContactProfileInvestorDataControl
     ''' Cancelling keeps focus in the field until the pair is consistent. The label argument names
     ''' the range.
     ''' </summary>
-    Private Sub txtPriceFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPriceFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
     End Sub
-    Private Sub txtPriceTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPriceTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
     End Sub
-    Private Sub txtGRMFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtGRMFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtGRMFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtGRMFrom.Value, Me.txtGRMTo.Value, "GRM") Then e.Cancel = True
     End Sub
-    Private Sub txtGRMTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtGRMTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtGRMTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtGRMFrom.Value, Me.txtGRMTo.Value, "GRM") Then e.Cancel = True
     End Sub
 
-    Private Sub txtPricePerSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPricePerSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
     End Sub
-    Private Sub txtPricePerSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPricePerSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
     End Sub
-    Private Sub txtSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
     End Sub
-    Private Sub txtSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
     End Sub
-    Private Sub txtUnitsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtUnitsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtUnitsFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtUnitsFrom.Value, Me.txtUnitsTo.Value, "Units") Then e.Cancel = True
     End Sub
-    Private Sub txtUnitsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtUnitsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtUnitsTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtUnitsFrom.Value, Me.txtUnitsTo.Value, "Units") Then e.Cancel = True
     End Sub
 
-    Private Sub txtBedsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtBedsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtBedsFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtBedsFrom.Value, Me.txtBedsTo.Value, "Bedrooms") Then e.Cancel = True
     End Sub
-    Private Sub txtBedsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtBedsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtBedsTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtBedsFrom.Value, Me.txtBedsTo.Value, "Bedrooms") Then e.Cancel = True
     End Sub
-    Private Sub txtBathsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtBathsFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtBathsFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtBathsFrom.Value, Me.txtBathsTo.Value, "Bathrooms") Then e.Cancel = True
     End Sub
-    Private Sub txtBathsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtBathsTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtBathsTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtBathsFrom.Value, Me.txtBathsTo.Value, "Bathrooms") Then e.Cancel = True
     End Sub
 
-    Private Sub txtNumFamiliesFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtNumFamiliesFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtNumFamiliesFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(Me.txtNumFamiliesFrom.Value, Me.txtNumFamiliesTo.Value, "# Families") Then e.Cancel = True
     End Sub
-    Private Sub txtNumFamiliesTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtNumFamiliesTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtNumFamiliesTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(Me.txtNumFamiliesFrom.Value, Me.txtNumFamiliesTo.Value, "# Families") Then e.Cancel = True
     End Sub
 
@@ -167,7 +167,7 @@ Partial Public Class ContactProfileInvestorDataControl
     ''' Cash-on-cash, cap rate and IRR are capped at 100. Bed and bath counts are capped at 999. The
     ''' other numeric fields keep their own default limits.
     ''' </summary>
-    Private Sub ContactProfileInvestorDataControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ContactProfileInvestorDataControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtMinCashOnCash.maxnum = 100
         txtBedsFrom.maxnum = 999
         txtBedsTo.maxnum = 999

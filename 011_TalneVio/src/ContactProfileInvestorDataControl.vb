@@ -9,6 +9,18 @@ Imports FenriLio.Enums
 Partial Public Class ContactProfileInvestorDataControl
     Inherits ContactProfileDataControl
 
+    ''' <summary>
+    ''' The base constructor builds only the base's own components; the investor's controls, and
+    ''' with them its handlers, come from this class's InitializeComponent.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
 #Region "Regular Methods"
 
     Public Overrides Sub FillProfileForm(ByVal contactform As ContactForm, ByVal profilecollection As clsAddressBookProfileCollection, ByVal profileindex As Integer)
@@ -201,7 +213,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdCalc_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdCalc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
 
         ' The calculator matches the current view; any other view value opens nothing.
         Select Case DealTypeViewUC
@@ -214,7 +226,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub chkNeeds1031_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkNeeds1031_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkNeeds1031.CheckedChanged
 
         If chkNeeds1031.Checked = True Then
             chkNeeds1031.Text = "Needs 1031 By"
@@ -236,7 +248,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdStylesOfHome_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdStylesOfHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStylesOfHome.Click
 
         Dim SQLStylesOfHome As String = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType ORDER BY PropHouseType"
         Dim datasource As DataTable = Functions.Data.GetDataTable(SQLStylesOfHome, False)
@@ -250,7 +262,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdPropertyTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdPropertyTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPropertyTypes.Click
 
         ' Commercial lists every classification whose class type is not 1, and residential
         ' lists only class type 1.
@@ -264,7 +276,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdStates_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdStates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStates.Click
 
         Dim SQLStates As String = "SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState ORDER BY StateCode"
         Dim datasource As DataTable = Functions.Data.GetDataTable(SQLStates, False)
@@ -286,7 +298,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdCities_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdCities_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCities.Click
 
         Dim stateuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexStates.DataSource, "HiddenUC", False, "", False, ",", False)
         ' Cities are offered only for the chosen states, so an empty state list stops here.
@@ -314,7 +326,7 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
-    Private Sub cmdNeighborhoods_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdNeighborhoods_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNeighborhoods.Click
 
         Dim cityuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
         ' Neighborhoods are offered only for the chosen cities, so an empty city list stops

@@ -249,19 +249,18 @@ Partial Public Class ContactProfileLenderDataControl
     End Sub
 
     ''' <summary>
-    ''' These term checks carry no Handles clause and are not added with AddHandler in this file, so
-    ''' they run only if wired up elsewhere.
+    ''' Term pairs use the "Term" label.
     ''' </summary>
-    Private Sub txtShortTermTermFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtShortTermTermFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtShortTermTermFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(CStr(Me.txtShortTermTermFrom.Value), CStr(Me.txtShortTermTermTo.Value), "Term") Then e.Cancel = True
     End Sub
-    Private Sub txtShortTermTermTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtShortTermTermTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtShortTermTermTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(CStr(Me.txtShortTermTermFrom.Value), CStr(Me.txtShortTermTermTo.Value), "Term") Then e.Cancel = True
     End Sub
-    Private Sub txtPermanentTermFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPermanentTermFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPermanentTermFrom.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeFrom(CStr(Me.txtPermanentTermFrom.Value), CStr(Me.txtPermanentTermTo.Value), "Term") Then e.Cancel = True
     End Sub
-    Private Sub txtPermanentTermTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtPermanentTermTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPermanentTermTo.Validating
         If Not TalneVio.Global.MsgBoxes.IsValidNumericRangeTo(CStr(Me.txtPermanentTermFrom.Value), CStr(Me.txtPermanentTermTo.Value), "Term") Then e.Cancel = True
     End Sub
 

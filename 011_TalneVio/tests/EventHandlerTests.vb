@@ -79,6 +79,23 @@ Public Class EventHandlerTests
         Assert.False(refused(priceFrom))
     End Sub
 
+    ' The investor's and the lender's range pairs, joined as the buyer's: a From above the To is
+    ' refused from either side.
+    <Fact>
+    Public Sub InvestorAndLenderRangesRefuseAFromAboveTheTo()
+        For Each pair As Object() In {New Object() {New ContactProfileInvestorDataControl, "txtBedsFrom", "txtBedsTo"},
+                                      New Object() {New ContactProfileLenderDataControl, "txtShortTermTermFrom", "txtShortTermTermTo"}}
+            Dim boxes() As Object = {Member(pair(0), pair(1)), Member(pair(0), pair(2))}
+            boxes(0).Value = 5
+            boxes(1).Value = 3
+            For Each box As Control In boxes
+                Dim e As New CancelEventArgs
+                WithWarningsClosed(Sub() Raise(box, "Validating", e))
+                Assert.True(e.Cancel, box.Name)
+            Next
+        Next
+    End Sub
+
     ' Each check-all / uncheck-all pair of the report wizard sets every row of its own grid.
     <Fact>
     Public Sub ReportWizardCheckAllAndUncheckAllSetEveryRowOfTheirGrid()
