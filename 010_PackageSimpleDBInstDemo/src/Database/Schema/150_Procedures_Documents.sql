@@ -48,6 +48,8 @@ VALUES (@DocTemplateUC, @DocTemplateCategoryUC_FK, @DocTemplateTableUC_FK, @DocT
 	@DocTemplateCreateNotesToUser, @DocTemplateCreateMergedLabelDocument, ISNULL(@DocTemplateDeleted, 0),
 	ISNULL(@DocTemplateDateTimeEntered, GETDATE()), @DocTemplateWhoEnteredUserLogin_FK, @DocTemplateDateTimeModified,
 	@DocTemplateWhoModifiedUserLogin_FK, @DocTemplateSystemType_FK)
+INSERT INTO tblDocTemplateRelatedTeam (DocTemplateUC_FK, TeamUC_FK)
+SELECT @DocTemplateUC, TempTeamUC FROM tblUserSecurity WHERE UserID = @DocTemplateWhoEnteredUserLogin_FK AND TempTeamUC > 0
 GO
 
 CREATE PROCEDURE usp_UpdateDocTemplate
@@ -399,6 +401,8 @@ INSERT INTO tblEmailTemplates (EmailTemplateUC, EmailTemplateTableUC_FK, EmailTe
 VALUES (@EmailTemplateUC, @EmailTemplateTableUC_FK, @EmailTemplateDescription, ISNULL(@EmailTemplateUseCodes, 0),
 	ISNULL(@EmailTemplateIsDeleted, 0), @EmailTemplateWhoEntered, @EmailTemplateWhoEntered,
 	CONVERT(varchar(30), GETDATE(), 120), @EmailTemplateSubject, @EmailTemplateMessage)
+INSERT INTO tblEmailTemplateRelatedTeam (EmailTemplateUC_FK, TeamUC_FK)
+SELECT @EmailTemplateUC, TempTeamUC FROM tblUserSecurity WHERE UserID = @EmailTemplateWhoEntered AND TempTeamUC > 0
 GO
 
 CREATE PROCEDURE usp_UpdateEmailTemplate
