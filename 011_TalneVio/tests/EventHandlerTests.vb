@@ -96,6 +96,23 @@ Public Class EventHandlerTests
         Next
     End Sub
 
+    ' The contact window's profile tab shows an investor profile in the investor's panel and writes
+    ' it back, a box left empty as an empty field.
+    <Fact>
+    Public Sub ProfileTabWritesAnInvestorProfileBack()
+        UseStandIn()
+        Dim profiles As New ZallaLix.clsAddressBookProfileCollection
+        profiles.Add(New ZallaLix.clsAddressBookProfile With {.ABookProfileClassTypeUC_FK = "2", .ABookProfileDealStatusIsActive = "True"})
+        Dim tab As New ContactProfileCollectionDataControl
+        tab.FillProfileCollectionForm(Nothing, profiles)
+        Dim panel As Control = CType(Member(tab, "pnlProfile"), Control).Controls(0)
+        Member(panel, "txtPriceTo").Value = 900000D
+        tab.FillProfileCollectionObject()
+        Dim investor As ZallaLix.clsAddressBookProfileInvestorResidential = profiles(0)
+        Assert.Equal("900000", investor.PriceTo)
+        Assert.Null(investor.PriceFrom)
+    End Sub
+
     ' Each check-all / uncheck-all pair of the report wizard sets every row of its own grid.
     <Fact>
     Public Sub ReportWizardCheckAllAndUncheckAllSetEveryRowOfTheirGrid()
