@@ -106,6 +106,9 @@ Public Class ContactProfileCollectionDataControl
             mEditor.AllowEdit = AllowEdit
             pnlProfile.Controls.Add(mEditor)
             mEditor.FillProfileForm(mContactForm, mCollection, index)
+            ' The panel shows the view of its profile, commercial or residential (FillProfileForm has
+            ' made the profile one or the other), as the panel's calculator and property types read it.
+            mEditor.SetupDealTypeView(IIf(Functions.Misc.GetProfileTypeDescription(mCollection(index)) Like "*Commercial", FenriLio.Enums.eABookProfileDealViewTypes.eCommercial, FenriLio.Enums.eABookProfileDealViewTypes.eResidential))
             cmbProfiles.SetComboSelectionValue(CStr(index))
             cmbProfileType.SetComboSelectionValue(mCollection(index).ABookProfileClassTypeUC_FK)
             cmbDealStatus.SetComboSelectionValue(CStr(FenriLio.Functions.DataFormat.GetBooleanFromString(mCollection(index).ABookProfileDealStatusIsActive)))

@@ -96,18 +96,24 @@ Public Class EventHandlerTests
         Next
     End Sub
 
-    ' The contact window's profile tab shows an investor profile in the investor's panel and writes
-    ' it back, a box left empty as an empty field.
+    ' The contact window's profile tab shows an investor profile in the investor's panel, in the
+    ' view of its kind, and writes it back, a box left empty as an empty field.
     <Fact>
-    Public Sub ProfileTabWritesAnInvestorProfileBack()
+    Public Sub ProfileTabShowsAnInvestorProfileAndWritesItBack()
         UseStandIn()
         Dim profiles As New ZallaLix.clsAddressBookProfileCollection
         profiles.Add(New ZallaLix.clsAddressBookProfile With {.ABookProfileClassTypeUC_FK = "2", .ABookProfileDealStatusIsActive = "True"})
         Dim tab As New ContactProfileCollectionDataControl
-        tab.FillProfileCollectionForm(Nothing, profiles)
-        Dim panel As Control = CType(Member(tab, "pnlProfile"), Control).Controls(0)
-        Member(panel, "txtPriceTo").Value = 900000D
-        tab.FillProfileCollectionObject()
+        Using window As New Form
+            window.Controls.Add(tab)
+            window.Show()
+            tab.FillProfileCollectionForm(Nothing, profiles)
+            Dim panel As Control = CType(Member(tab, "pnlProfile"), Control).Controls(0)
+            Assert.True(Member(panel, "gbResidential").Visible)
+            Assert.False(Member(panel, "gbCommercial").Visible)
+            Member(panel, "txtPriceTo").Value = 900000D
+            tab.FillProfileCollectionObject()
+        End Using
         Dim investor As ZallaLix.clsAddressBookProfileInvestorResidential = profiles(0)
         Assert.Equal("900000", investor.PriceTo)
         Assert.Null(investor.PriceFrom)
