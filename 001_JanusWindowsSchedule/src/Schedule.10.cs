@@ -275,6 +275,10 @@ namespace Janus.Windows.Schedule
 		internal void ResolveResolution()
 		{
 			this.appointments.DetachAll();
+			// The appointments put back here are the schedule's own (read from its data source or filtered
+			// again), not added to it: adh is false meanwhile, so AppointmentAdded is not raised for them.
+			bool added = adh;
+			adh = false;
 			
 			foreach (ScheduleAppointment app in this.allAppointments)
 			{
@@ -301,6 +305,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
+			adh = added;
 
 			this.ResolveRecurringExceptions();
 

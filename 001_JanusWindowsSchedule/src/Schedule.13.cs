@@ -1392,7 +1392,8 @@ namespace Janus.Windows.Schedule
 			}
 
 			AppointmentEventArgs e = new AppointmentEventArgs(sa);
-			OnAppointmentAdded(e);
+			// Appointments loaded or put back (adh false) keep their reminders but are not announced as added.
+			if (adh) OnAppointmentAdded(e);
 		}
 
 		/// <summary>

@@ -243,7 +243,7 @@ namespace Janus.Windows.Schedule
 		internal const string DesignTimeStandardLayoutKey = "ScheduleLayoutData";
 
 		private DayViewHeaderArea dayViewHeaders = new DayViewHeaderArea();
-		// Set while appointments are loaded from a stream.
+		// Cleared while appointments are loaded from a stream or the data source.
 		private bool adh = true;
 		// Cleared while the Schedule writes its appointments to a stream.
 		private bool adj = true;
