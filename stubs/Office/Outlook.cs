@@ -63,6 +63,8 @@ namespace Microsoft.Office.Interop.Outlook
 
         public object GetItemFromID(string entryID, object entryIDStore = null)
         {
+            // An empty ID names no item: the sync asks for one when the folder is empty and skips what is not an item.
+            if (string.IsNullOrEmpty(entryID)) return null;
             if (Directory.Exists(Application.Root))
                 foreach (var f in Directory.GetFiles(Application.Root, entryID + ".xml", SearchOption.AllDirectories))
                     return OutlookItem.Load(f);

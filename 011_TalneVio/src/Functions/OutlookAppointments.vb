@@ -230,7 +230,7 @@ Namespace [Global].Functions
                                                 End If
 
 
-                                                If olAppointment.LastModificationTime = "" Then
+                                                If olAppointment.LastModificationTime = Nothing Then
                                                     ' If Outlook reports no modification time, the
                                                     ' creation time is used instead.
                                                     DateTimeModified = olAppointment.CreationTime
@@ -345,6 +345,8 @@ Namespace [Global].Functions
                                         ' The schedule item is deleted before the database row,
                                         ' with the same ID in both calls.
                                         BLAppointment.DeleteAppointment(intTalneVioID, SR.PublicVariables.CurrentUserID)
+                                        ' The next item has moved into this place, so it is read at the same index.
+                                        intProcessedItems -= 1
                                     Else
 
                                         JanusAppointment = CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments(intProcessedItems)
