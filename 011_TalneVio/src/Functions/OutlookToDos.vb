@@ -141,7 +141,7 @@ Namespace [Global].Functions
                                             Else
                                                 TalneVioLastModifiedDate = TalneVioToDo.DateTimeModified
                                             End If
-                                            If olTask.LastModificationTime = "" Then
+                                            If olTask.LastModificationTime = Nothing Then
                                                 OutlookLastModifiedDate = olTask.CreationTime
                                             Else
                                                 OutlookLastModifiedDate = olTask.LastModificationTime
@@ -498,7 +498,7 @@ Namespace [Global].Functions
 
             ' 1/1/4501 is treated the same as an empty due date. SaveToDoInOutlook writes that
             ' same date when a to-do has no due date, so the round trip keeps it empty.
-            If OutlookTask.DueDate = "" Or OutlookTask.DueDate = "1/1/4501" Then
+            If OutlookTask.DueDate = Nothing Or OutlookTask.DueDate = "1/1/4501" Then
                 o_clsToDos.DueDateTime = ""
             Else
                 o_clsToDos.DueDateTime = OutlookTask.DueDate
