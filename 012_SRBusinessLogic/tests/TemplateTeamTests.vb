@@ -3,10 +3,10 @@ Imports SRBusinessLogic
 
 ''' <summary>
 ''' With teams on, the administrator chooses the team first (ISAdminForm keeps it as the user's temporary team), then
-''' the template windows list that team's templates.
+''' the template and custom field windows list that team's templates and fields.
 ''' </summary>
 Public Class TemplateTeamTests
-    ' A new e-mail or document template belongs to the team chosen for it, so the team's list shows it.
+    ' A new e-mail or document template, or custom field, belongs to the team chosen for it, so the team's list shows it.
     <Fact>
     Public Sub NewTemplatesAreListedForTheTeamChosenForThem()
         SRBLCommissionsTests.UseStandIn()
@@ -20,15 +20,21 @@ Public Class TemplateTeamTests
         Dim doc As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplateTableUC_FK = "1", .DocTemplatePath = "letters\welcome.dot",
             .DocTemplateDescription = "Welcome " & team, .DocTemplateWhoEnteredUserLogin_FK = userID}
         Call (New SRBLDocTemplate).SaveDocTemplate(doc)
+        Dim field As New ZallaLix.clsCustomAttributeField With {.CustomAttributeFieldUC = "0", .CustomAttributeFieldName = "Field " & team,
+            .CustomAttributeFieldDataTypeUC_FK = "1", .CustomAttributeFieldWhoEntered = userID}
+        Assert.True((New SRBLCustomAttributeField).SaveCustomAttributeField(field))
 
-        Dim settings As ZallaLix.clsAdmin = ZallaLix.Global.PublicVariables.AdminSettings
+        Dim settings As ZallaLix.clsAdmin = ZallaLix.Global.PublicVariables.AdminSettings, myTeams As String = FenriLio.PublicVariables.MyTeams
+        FenriLio.PublicVariables.MyTeams = team
         ZallaLix.Global.PublicVariables.AdminSettings = New ZallaLix.clsAdmin With {
             .TeamSettings = New ZallaLix.clsAdmin.clsTeamSettings With {.EnableTeams = "True", .FilterByTeams = "True"}}
         Try
             Assert.Single((New SRBLEmailTemplates).GetEmailTemplatesForUser(myteams:=team).Select("Value = " & mailUC))
             Assert.Single((New SRBLDocTemplate).GetDocTemplatesForUser(myteams:=team).Select("Value = " & doc.DocTemplateUC))
+            Assert.Single((New SRBLCustomAttributeField).GetCustomAttributeFieldsForUser().Select("Value = " & field.CustomAttributeFieldUC))
         Finally
             ZallaLix.Global.PublicVariables.AdminSettings = settings
+            FenriLio.PublicVariables.MyTeams = myTeams
         End Try
     End Sub
 End Class

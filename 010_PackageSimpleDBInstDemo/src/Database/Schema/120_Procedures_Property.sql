@@ -775,6 +775,8 @@ INSERT INTO tblCustomAttributeFields (CustomAttributeFieldUC, CustomAttributeFie
 	CustomAttributeFieldLookupListUC_FK, CustomAttributeFieldWhoEntered)
 VALUES (@CustomAttributeFieldUC, @CustomAttributeFieldName, @CustomAttributeFieldDataTypeUC_FK,
 	@CustomAttributeFieldLookupListUC_FK, @CustomAttributeFieldWhoEntered)
+INSERT INTO tblCustomAttributeFieldRelatedTeam (CustomAttributeFieldUC_FK, TeamUC_FK)
+SELECT @CustomAttributeFieldUC, TempTeamUC FROM tblUserSecurity WHERE UserID = @CustomAttributeFieldWhoEntered AND TempTeamUC > 0
 GO
 
 CREATE PROCEDURE usp_UpdateCustomAttributeField
