@@ -6,9 +6,9 @@ Imports FenriLio.Enums
 #End Region
 
 ''' <summary>
-''' The buyer profile's buttons and range fields, as the investor profile has them: the calculator
-''' of the view shown, the 1031 exchange fields, the choosers of states, cities, neighborhoods,
-''' property types and styles of home, and the From/To range checks.
+''' The buyer profile's panel, as the investor profile has it: the profile shown in the view of its
+''' kind and written back, the calculator of the view shown, the 1031 exchange fields, the choosers
+''' of states, cities, neighborhoods, property types and styles of home, and the From/To checks.
 ''' </summary>
 Partial Public Class ContactProfileBuyerDataControl
     Inherits ContactProfileDataControl
@@ -22,6 +22,175 @@ Partial Public Class ContactProfileBuyerDataControl
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+
+    End Sub
+
+    Public Overrides Sub FillProfileForm(ByVal contactform As ContactForm, ByVal profilecollection As ZallaLix.clsAddressBookProfileCollection, ByVal profileindex As Integer)
+        Me.ContactForm = contactform
+        Me.ProfileCollection = profilecollection
+        Me.ProfileIndex = profileindex
+        Me.Profile = profilecollection(profileindex)
+        FillProfile()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the investment type list from the lookup table, as the investor profile does.
+    ''' </summary>
+    Private Sub SetupDropdowns()
+
+        TalneVio.Global.Functions.ComboBox.FillComboboxWithSql(Me.cmbInvestmentType, "SELECT LookupInvestmentTypeUC AS Value, LookupInvestmentTypeName AS Display FROM tblLookupInvestmentType ORDER BY LookupInvestmentTypeName", True, False)
+
+    End Sub
+
+    Private Sub FillProfile()
+
+        ' A profile that is not yet a buyer's becomes a Buyer Commercial or Residential, in the
+        ' same slot of the collection, so the save stores the converted object.
+        If Not TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerCommercial And Not TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerResidential Then
+            Profile = ConvertProfile(Profile, eABookProfileTypes.eBuyer)
+            ProfileCollection(ProfileIndex) = Profile
+        End If
+
+        SetupDropdowns()
+
+        txtNotes.Text = Profile.ABookProfileNotes & ""
+        Dim SQL As String = "SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileStates) & ")") & " ORDER BY StateCode"
+        Functions.GridEx.FillGridExWithSql(gexStates, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileCities) & ")") & " ORDER BY City"
+        Functions.GridEx.FillGridExWithSql(gexCities, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileNeighborhoods) & ")") & " ORDER BY Neighborhood"
+        Functions.GridEx.FillGridExWithSql(gexNeighborhoods, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfilePropertyTypes) & ")") & " ORDER BY PropertyClassificationType"
+        Functions.GridEx.FillGridExWithSql(gexPropertyTypes, SQL, False, True, True, False, True, False, False, False, False)
+
+        Dim profilebase As ZallaLix.clsAddressBookProfileBuyerInvestorBase = Profile
+        chkNeeds1031.Checked = Functions.Misc.GetBooleanFromString(profilebase.Needs1031)
+        txt1031Date.Text = profilebase.Needs1031ByDate & ""
+        txt1031Amount.Text = profilebase.Needs1031Amount & ""
+        txtPriceFrom.Text = profilebase.PriceFrom & ""
+        txtPriceTo.Text = profilebase.PriceTo & ""
+        txtGRMFrom.Text = profilebase.GRMFrom & ""
+        txtGRMTo.Text = profilebase.GRMTo & ""
+        txtPricePerSqFtFrom.Text = profilebase.PricePerSqFtFrom & ""
+        txtPricePerSqFtTo.Text = profilebase.PricePerSqFtTo & ""
+        txtSqFtFrom.Text = profilebase.SqFtFrom & ""
+        txtSqFtTo.Text = profilebase.SqFtTo & ""
+
+        If TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerCommercial Then
+            Dim profile2 As ZallaLix.clsAddressBookProfileBuyerCommercial = Profile
+
+            txtMinCapRate.Text = profile2.MinCapRate & ""
+            Functions.ComboBox.SetComboSelectionValue(cmbInvestmentType, profile2.InvestmentTypeUC_FK & "")
+            txtMinCashOnCash.Text = profile2.MinCashOnCash & ""
+            txtUnitsFrom.Text = profile2.UnitsFrom & ""
+            txtUnitsTo.Text = profile2.UnitsTo & ""
+
+        ElseIf TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerResidential Then
+            Dim profile2 As ZallaLix.clsAddressBookProfileBuyerResidential = Profile
+
+            txtBedsFrom.Text = profile2.BedroomsFrom & ""
+            txtBedsTo.Text = profile2.BedroomsTo & ""
+            txtBathsFrom.Text = profile2.BathroomsFrom & ""
+            txtBathsTo.Text = profile2.BathroomsTo & ""
+            txtNumFamiliesFrom.Text = profile2.NumFamiliesFrom & ""
+            txtNumFamiliesTo.Text = profile2.NumFamiliesTo & ""
+            ' Styles of home are kept on residential profiles only.
+            SQL = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType WHERE PropHouseTypeUC " & IIf(profile2.StylesOfHome = "", "= -1", " IN (" & SafeUCList(profile2.StylesOfHome) & ")") & " ORDER BY PropHouseType"
+            Functions.GridEx.FillGridExWithSql(gexStylesOfHome, SQL, False, True, True, False, True, False, False, False, False)
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes the fields back into the profile; the number boxes give DBNull when empty, so each
+    ''' is written as a string (an empty box as "").
+    ''' </summary>
+    Public Overrides Sub FillProfileObject()
+
+        Profile.ABookProfileNotes = txtNotes.Text
+        Profile.ABookProfileStates = Functions.Data.GetCommaSeparatedStringFromDataTable(gexStates.DataSource, "HiddenUC", False, "", False, ",", False)
+        Profile.ABookProfileCities = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
+        Profile.ABookProfileNeighborhoods = Functions.Data.GetCommaSeparatedStringFromDataTable(gexNeighborhoods.DataSource, "HiddenUC", False, "", False, ",", False)
+        Profile.ABookProfilePropertyTypes = Functions.Data.GetCommaSeparatedStringFromDataTable(gexPropertyTypes.DataSource, "HiddenUC", False, "", False, ",", False)
+
+        Dim profilebase As ZallaLix.clsAddressBookProfileBuyerInvestorBase = Profile
+        profilebase.Needs1031 = CStr(chkNeeds1031.Checked)
+        profilebase.Needs1031ByDate = txt1031Date.Text
+        profilebase.Needs1031Amount = txt1031Amount.Value & ""
+        profilebase.PriceFrom = txtPriceFrom.Value & ""
+        profilebase.PriceTo = txtPriceTo.Value & ""
+        profilebase.GRMFrom = txtGRMFrom.Value & ""
+        profilebase.GRMTo = txtGRMTo.Value & ""
+        profilebase.PricePerSqFtFrom = txtPricePerSqFtFrom.Value & ""
+        profilebase.PricePerSqFtTo = txtPricePerSqFtTo.Value & ""
+        profilebase.SqFtFrom = txtSqFtFrom.Value & ""
+        profilebase.SqFtTo = txtSqFtTo.Value & ""
+
+        ' Only the fields of the profile's own kind are written.
+        If TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerCommercial Then
+            Dim profile2 As ZallaLix.clsAddressBookProfileBuyerCommercial = Profile
+
+            profile2.MinCapRate = txtMinCapRate.Value & ""
+            profile2.InvestmentTypeUC_FK = Functions.ComboBox.GetComboSelectionValue(cmbInvestmentType)
+            profile2.MinCashOnCash = txtMinCashOnCash.Value & ""
+            profile2.UnitsFrom = txtUnitsFrom.Value & ""
+            profile2.UnitsTo = txtUnitsTo.Value & ""
+
+        ElseIf TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerResidential Then
+            Dim profile2 As ZallaLix.clsAddressBookProfileBuyerResidential = Profile
+
+            profile2.BathroomsFrom = txtBathsFrom.Value & ""
+            profile2.BathroomsTo = txtBathsTo.Value & ""
+            profile2.BedroomsFrom = txtBedsFrom.Value & ""
+            profile2.BedroomsTo = txtBedsTo.Value & ""
+            profile2.NumFamiliesFrom = txtNumFamiliesFrom.Value & ""
+            profile2.NumFamiliesTo = txtNumFamiliesTo.Value & ""
+            profile2.StylesOfHome = Functions.Data.GetCommaSeparatedStringFromDataTable(gexStylesOfHome.DataSource, "HiddenUC", False, "", False, ",", False)
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Makes the profile the buyer's of the view chosen, commercial or residential (in the same slot
+    ''' of the collection), and shows that view's fields; the calculator and property types read it.
+    ''' </summary>
+    Public Overrides Sub SetupDealTypeView(ByVal dealtypeuc As eABookProfileDealViewTypes)
+
+        If dealtypeuc = eABookProfileDealViewTypes.eCommercial Then
+
+            If Not Profile Is Nothing And Not TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerCommercial Then
+                ' The new profile is built from the old one before the old one is disposed.
+                Profile = New ZallaLix.clsAddressBookProfileBuyerCommercial(Profile)
+                ProfileCollection(ProfileIndex).Dispose()
+                ProfileCollection(ProfileIndex) = Profile
+                FillProfile()
+            End If
+
+            gbCommercial.Visible = True
+            gbResidential.Visible = False
+            frameStyleofHome.Visible = False
+            framePropertyTypes.Left = 116
+
+        ElseIf dealtypeuc = eABookProfileDealViewTypes.eResidential Then
+
+            If Not Profile Is Nothing And Not TypeOf Profile Is ZallaLix.clsAddressBookProfileBuyerResidential Then
+                Profile = New ZallaLix.clsAddressBookProfileBuyerResidential(Profile)
+                ProfileCollection(ProfileIndex).Dispose()
+                ProfileCollection(ProfileIndex) = Profile
+                FillProfile()
+            End If
+
+            gbCommercial.Visible = False
+            gbResidential.Visible = True
+            frameStyleofHome.Visible = True
+            framePropertyTypes.Left = 16
+
+        End If
+
+        'set the View version so they save properly into the database
+        DealTypeViewUC = dealtypeuc
 
     End Sub
 
@@ -134,22 +303,22 @@ Partial Public Class ContactProfileBuyerDataControl
     ''' the pair is consistent.
     ''' </summary>
     Private Sub txtPriceFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceFrom.Validating
-        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPriceFrom.Value & "", Me.txtPriceTo.Value & "", "Price") Then e.Cancel = True
     End Sub
     Private Sub txtPriceTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPriceTo.Validating
-        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPriceFrom.Value, Me.txtPriceTo.Value, "Price") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPriceFrom.Value & "", Me.txtPriceTo.Value & "", "Price") Then e.Cancel = True
     End Sub
     Private Sub txtPricePerSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtFrom.Validating
-        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtPricePerSqFtFrom.Value & "", Me.txtPricePerSqFtTo.Value & "", "Price Per Sq Ft") Then e.Cancel = True
     End Sub
     Private Sub txtPricePerSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPricePerSqFtTo.Validating
-        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPricePerSqFtFrom.Value, Me.txtPricePerSqFtTo.Value, "Price Per Sq Ft") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtPricePerSqFtFrom.Value & "", Me.txtPricePerSqFtTo.Value & "", "Price Per Sq Ft") Then e.Cancel = True
     End Sub
     Private Sub txtSqFtFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtFrom.Validating
-        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeFrom(Me.txtSqFtFrom.Value & "", Me.txtSqFtTo.Value & "", "SqFt") Then e.Cancel = True
     End Sub
     Private Sub txtSqFtTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSqFtTo.Validating
-        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtSqFtFrom.Value, Me.txtSqFtTo.Value, "SqFt") Then e.Cancel = True
+        If Not MsgBoxes.IsValidNumericRangeTo(Me.txtSqFtFrom.Value & "", Me.txtSqFtTo.Value & "", "SqFt") Then e.Cancel = True
     End Sub
 
     'Keeps only the whole numbers of a comma separated key list, so the list is safe to put in an IN clause

@@ -119,6 +119,31 @@ Public Class EventHandlerTests
         Assert.Null(investor.PriceFrom)
     End Sub
 
+    ' A saved buyer profile shows in the buyer's panel, in its commercial view, and an edit is
+    ' written back; an empty box passes its From/To check and is written as an empty field.
+    <Fact>
+    Public Sub ProfileTabShowsABuyerProfileAndWritesItBack()
+        UseStandIn()
+        Dim profiles As New ZallaLix.clsAddressBookProfileCollection
+        profiles.Add(New ZallaLix.clsAddressBookProfileBuyerCommercial With {.ABookProfileClassTypeUC_FK = "1", .ABookProfileDealStatusIsActive = "True", .PriceTo = "900000"})
+        Dim tab As New ContactProfileCollectionDataControl
+        Using window As New Form
+            window.Controls.Add(tab)
+            window.Show()
+            tab.FillProfileCollectionForm(Nothing, profiles)
+            Dim panel As ContactProfileBuyerDataControl = CType(Member(tab, "pnlProfile"), Control).Controls(0)
+            Assert.True(Member(panel, "gbCommercial").Visible)
+            Assert.Equal(900000D, Member(panel, "txtPriceTo").Value)
+            Member(panel, "txtUnitsTo").Value = 12D
+            Dim e As New CancelEventArgs
+            Raise(CType(Member(panel, "txtPriceFrom"), Control), "Validating", e)
+            Assert.False(e.Cancel)
+            tab.FillProfileCollectionObject()
+        End Using
+        Dim buyer As ZallaLix.clsAddressBookProfileBuyerCommercial = profiles(0)
+        Assert.Equal({"900000", "12", ""}, {buyer.PriceTo, buyer.UnitsTo, buyer.PriceFrom})
+    End Sub
+
     ' Each check-all / uncheck-all pair of the report wizard sets every row of its own grid.
     <Fact>
     Public Sub ReportWizardCheckAllAndUncheckAllSetEveryRowOfTheirGrid()
