@@ -47,7 +47,8 @@ namespace Janus.Windows.GridEX.EditControls
         public int DecimalDigits { get => decimalDigits; set { decimalDigits = value; ShowValue(); } }
         public event EventHandler ValueChanged;
 
-        /// <summary>The number (decimal), or DBNull/0/Nothing for an empty box as NullBehavior says.</summary>
+        /// <summary>The number (decimal), or DBNull/0/Nothing for an empty box as NullBehavior says; Nothing set in code
+        /// (as the designers set it) stays Nothing under the DBNull behaviours.</summary>
         [Bindable(true)]
         public object Value
         {
@@ -55,6 +56,7 @@ namespace Janus.Windows.GridEX.EditControls
             set
             {
                 object v = value == null || value is DBNull || (value is string s && s.Trim().Length == 0) ? EmptyValue : value;
+                if (value == null && v is DBNull) v = null;
                 if (!(v is DBNull) && TryParse(Convert.ToString(v, CultureInfo.CurrentCulture), out decimal d)) v = d;
                 bool changed = !Equals(this.value, v);
                 this.value = v;
@@ -103,7 +105,7 @@ namespace Janus.Windows.GridEX.EditControls
         public override string Text
         {
             get => base.Text;
-            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else base.Text = value; }
+            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = DBNull.Value; else base.Text = value; }
         }
 
         protected override void OnTextChanged(EventArgs e)
@@ -119,7 +121,7 @@ namespace Janus.Windows.GridEX.EditControls
         protected override void OnValidating(CancelEventArgs e)
         {
             if (TryParse(base.Text, out decimal d)) Value = d;
-            else if (base.Text.Trim().Length == 0) Value = null;
+            else if (base.Text.Trim().Length == 0) Value = DBNull.Value;
             else ShowValue();
             base.OnValidating(e);
         }
