@@ -95,14 +95,26 @@ namespace Janus.Windows.EditControls
             get { return base.Items; }
         }
 
+        // Binding a list raises no selection change (the callers choose the item once the list is in; the
+        // Windows Forms combo moves to the first row as it binds, or as it gets its binding context).
+        private bool binding;
+
         protected override void OnDataSourceChanged(EventArgs e)
         {
             boundItems.Clear();
-            base.OnDataSourceChanged(e);
+            binding = true;
+            try { base.OnDataSourceChanged(e); } finally { binding = false; }
+        }
+
+        protected override void OnBindingContextChanged(EventArgs e)
+        {
+            binding = true;
+            try { base.OnBindingContextChanged(e); } finally { binding = false; }
         }
 
         protected override void OnSelectedIndexChanged(EventArgs e)
         {
+            if (binding) return;
             base.OnSelectedIndexChanged(e);
             SelectedItemChanged?.Invoke(this, e);
         }
