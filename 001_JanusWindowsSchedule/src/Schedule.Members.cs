@@ -428,7 +428,16 @@ namespace Janus.Windows.Schedule
 		/// <summary>The day columns of the view.</summary>
 		internal DayColumnCollection Days
 		{
-			get { return this.dayColumns; }
+			get
+			{
+				// The plain rendering lays out no day columns; the days it shows stand for them.
+				if (!this.UsesSimpleView())
+					return this.dayColumns;
+				DayColumnCollection shown = new DayColumnCollection();
+				for (int i = 0; i < this.SimpleDayCount(); i++)
+					shown.Add(new DayColumn(this.SimpleFirstDay().AddDays(i)));
+				return shown;
+			}
 		}
 
 		/// <summary>The image list the appointments' image indexes refer to, as ImageSource chooses.</summary>

@@ -123,10 +123,36 @@ namespace Janus.Windows.Schedule
 				return;
 			if (this.view == ScheduleView.MonthView)
 				this.PaintSimpleMonth(g, area);
-			else if (this.view == ScheduleView.DayView)
-				this.PaintSimpleDays(g, area, this.currentDate.Date, 1);
 			else
-				this.PaintSimpleDays(g, area, this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.GetFirstDayOfWeek(this.currentDate), this.view == ScheduleView.WorkWeek ? 5 : 7);
+				this.PaintSimpleDays(g, area, this.SimpleFirstDay(), this.SimpleDayCount());
+		}
+
+		/// The first day the day, work-week or week view shows, and how many days it shows.
+		private DateTime SimpleFirstDay()
+		{
+			if (this.view == ScheduleView.DayView)
+				return this.currentDate.Date;
+			return this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.GetFirstDayOfWeek(this.currentDate);
+		}
+
+		private int SimpleDayCount()
+		{
+			return this.view == ScheduleView.DayView ? 1 : (this.view == ScheduleView.WorkWeek ? 5 : 7);
+		}
+
+		/// A printed page draws the view as the screen does, into an area of the page: the month, or
+		/// the given days. What the screen drew where (for clicks) is kept.
+		internal void PrintSimpleView(Graphics g, Rectangle area, DateTime first, int days)
+		{
+			ArrayList boxes = this.simpleBoxes, cells = this.simpleCells;
+			this.simpleBoxes = new ArrayList();
+			this.simpleCells = new ArrayList();
+			if (this.view == ScheduleView.MonthView)
+				this.PaintSimpleMonth(g, area);
+			else
+				this.PaintSimpleDays(g, area, first, days);
+			this.simpleBoxes = boxes;
+			this.simpleCells = cells;
 		}
 
 		private void PaintSimpleDays(Graphics g, Rectangle area, DateTime first, int days)

@@ -66,5 +66,16 @@ namespace Janus.Windows.Schedule
 		private void PrepareWeekAppointments()
 		{
 		}
+
+		/// The view is drawn into the print area by the Schedule's own rendering, with the days it
+		/// shows. A two-page week or month is drawn across twice the page width (printBounds), and
+		/// the second page shows its right half.
+		private void DrawScheduleView(Graphics g)
+		{
+			Rectangle area = this.printBounds;
+			if (this.currentPage > 1)
+				area.X -= this.pageWidth;
+			this.schedule.PrintSimpleView(g, area, this.schedule.Days[0].GetDate(), this.schedule.Days.Count);
+		}
 	}
 }

@@ -801,8 +801,8 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// Draws the calendar for the month of the range end near the top right. If the range
-		/// starts in an earlier month, a second calendar is placed 110 units to its left.
+		/// Draws the calendar for the month of the last day the view shows near the top right. If
+		/// its first day is in an earlier month, a second calendar is placed 110 units to its left.
 		/// </summary>
 		private void DrawCalendars(Graphics g, Rectangle r)
 		{
@@ -810,14 +810,7 @@ namespace Janus.Windows.Schedule
 			this.PrepareCalendarDayHeaders();
 			this.CreateCalendar(g, calendarPoint);
 
-			DateTime fromDate = DateTime.MinValue, toDate = DateTime.MinValue;
-			if(schedule.IsValidRange() == true)
-			{
-				fromDate = schedule.DateRange.Start;
-				toDate = schedule.DateRange.End;
-			}
-			else
-				toDate = schedule.Dates[0];
+			DateTime fromDate = schedule.Days[0].GetDate(), toDate = schedule.Days[schedule.Days.Count - 1].GetDate();
 
 			calendar.SetYear(toDate.Year);
 			calendar.SetMonth(toDate.Month);
@@ -3296,7 +3289,6 @@ namespace Janus.Windows.Schedule
 				printBounds = e.MarginBounds;
 				pageWidth = e.MarginBounds.Width;
 				pageRight = e.MarginBounds.Right;
-				int monthChunk = 7;
 				this.maxPages = 1;
 				// A two-page week or month is laid out as one area twice the margin width and then
 				// split. The second page draws the same cells shifted left by pageWidth. For
@@ -3305,19 +3297,12 @@ namespace Janus.Windows.Schedule
 				if(layoutPages == LayoutPages.TwoPages && schedule.View != ScheduleView.DayView && schedule.View != ScheduleView.WorkWeek)
 				{
 					printBounds.Width = printBounds.Width *2;
-					// The two-page layout always compresses weekends, so each page carries three
-					// of the six columns.
-					monthChunk = 3;
 					compressWeekEndsActive = true;
 					maxPages = 2;
 				}
-				else if(compressWeekEndsActive && schedule.View == ScheduleView.MonthView)
-					monthChunk = 6;
 
-				DayColumn day;
-				// Layout is built only while currentPage is 1. The second page of a two-page week
-				// or month reuses dayColumns, dayHeaders and displayedAppointments from that pass,
-				// so PrepareWeekView and PrepareMonthView must run before any second page.
+				// The view under the date header is drawn by the Schedule's own rendering (see
+				// DrawScheduleView); the second page of a two-page week or month draws its right half.
 				if(currentPage == 1)
 				{
 					// White fill and black text are the colours used whenever GrayShading is off.
@@ -3328,9 +3313,7 @@ namespace Janus.Windows.Schedule
 					{
 						if(showDateHeader)
 							this.DrawWeekDateHeader(e.Graphics);
-						this.PrepareWeekView(e.Graphics);
-						this.DrawWeekView(e.Graphics);
-						this.DrawAppointments(e.Graphics, 1, 1, -1);
+						this.DrawScheduleView(e.Graphics);
 					}
 					else if(schedule.View == ScheduleView.DayView || schedule.View == ScheduleView.WorkWeek)
 					{
@@ -3353,75 +3336,30 @@ namespace Janus.Windows.Schedule
 								this.DrawDayDateHeader(e.Graphics, schedule.Days.GetAt(pageNumber).GetDate());
 							this.allDayCount = 0;
 						}
+						// One day per page, or all the view's days on one page.
 						if(this.DayViewPrintMode == DayViewPrintMode.PagePerDay)
-						{
-							this.ClearDisplayedAppointments();
-							day = schedule.Days.GetAt(pageNumber);
-							this.LayoutDay(e.Graphics, day);
-							// schedule.Days supplies the date, but the column laid out for this
-							// print (dayColumns) is the one drawn. Both are indexed by pageNumber,
-							// so they must stay in the same order.
-							day = dayColumns[pageNumber];
-							this.PrepareDayViewContent(day);
-							// The background goes under the grid, time navigator and appointments,
-							// so it must be drawn first.
-							schedule.DrawBackground(e.Graphics, printBounds, headerBounds, schedule.BackgroundImage, headerBounds);
-							this.DrawDayViewContent(e.Graphics, day);
-							this.DrawTimeNavigator(e.Graphics);
-							this.DrawDayViewFrame(e.Graphics);
-							this.DrawHeaderAppointmentDay(e.Graphics, printBounds.Top + 1, day.GetDate());
-							this.DrawAppointmentBuffers(e.Graphics, day);
-							this.DrawAppointments(e.Graphics, 0, 0, day.CellBounds.Width);
-						}
+							schedule.PrintSimpleView(e.Graphics, printBounds, schedule.Days.GetAt(pageNumber).GetDate(), 1);
 						else
-						{
-							this.PreparePerView(e.Graphics);
-							if(showDateHeader)
-							{
-								this.DrawDayViewFrame(e.Graphics);
-								this.DrawHeaderAppointmentDay(e.Graphics, printBounds.Top + 1);
-							}
-							else
-							{
-								this.DrawDayViewFrame(e.Graphics);
-								this.DrawHeaderAppointmentDay(e.Graphics, printBounds.Top + 1);
-							}
-							schedule.DrawBackground(e.Graphics, printBounds, headerBounds, schedule.BackgroundImage, headerBounds);
-							this.DrawTimeNavigator(e.Graphics);
-							foreach(DayColumn column in dayColumns)
-							{
-								this.ClearDisplayedAppointments();
-								this.PrepareDayViewContent(column);
-								this.DrawDayViewContent(e.Graphics, column);
-								this.DrawAppointmentBuffers(e.Graphics, column);
-								this.DrawAppointments(e.Graphics, 0, 0, -1);
-							}
-						}
+							this.DrawScheduleView(e.Graphics);
 					}
 					else
 					{
 						if(showDateHeader)
 							this.DrawMonthDateHeader(e.Graphics);
-						this.PrepareMonthView(e.Graphics);
-						this.DrawMonthView(e.Graphics, 1, monthChunk);
-						this.DrawAppointments(e.Graphics, 1, monthChunk, -1);
+						this.DrawScheduleView(e.Graphics);
 					}
 				}
 				else if(schedule.View == ScheduleView.WeekView)
 				{
 					if(showDateHeader)
 						this.DrawWeekDateHeader(e.Graphics);
-					this.DrawWeekView(e.Graphics);
-					this.DrawAppointments(e.Graphics, 2, 2, -1);
+					this.DrawScheduleView(e.Graphics);
 				}
 				else if(schedule.View == ScheduleView.MonthView)
 				{
 					if(showDateHeader)
 						this.DrawMonthDateHeader(e.Graphics);
-					// The second month page draws chunks 4 through 6. This matches the
-					// three-column split set above, where chunks 1 to 3 are on page 1.
-					this.DrawMonthView(e.Graphics, 4, 6);
-					this.DrawAppointments(e.Graphics, 4, 6, -1);
+					this.DrawScheduleView(e.Graphics);
 				}
 
 				if(showDateHeader)

@@ -1,4 +1,8 @@
 using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Drawing.Imaging;
+using System.Drawing.Printing;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -184,6 +188,52 @@ namespace Janus.Windows.Schedule.Tests
                 Application.DoEvents();
                 Assert.Equal(v, schedule.View);
                 Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
+            }
+        }
+
+        // The pages a print document prints, as PNG bytes. Mono's PrintDocument.Print (and its
+        // PreviewPrintController) ask CUPS for a printer and its paper size, which a machine without a
+        // printer has not; so the pages are printed as Print does it, onto white Letter-size page
+        // images at 100 dpi with one-inch margins, as the preview controller makes them.
+        static List<byte[]> PrintedPages(PrintDocument doc)
+        {
+            var flags = System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance;
+            typeof(PrintDocument).GetMethod("OnBeginPrint", flags).Invoke(doc, new object[] { new PrintEventArgs() });
+            var pages = new List<byte[]>();
+            PrintPageEventArgs e;
+            do
+            {
+                using (var page = new Bitmap(850, 1100))
+                using (var stream = new MemoryStream())
+                {
+                    using (Graphics g = Graphics.FromImage(page))
+                    {
+                        g.Clear(Color.White);
+                        e = new PrintPageEventArgs(g, new Rectangle(100, 100, 650, 900), new Rectangle(0, 0, 850, 1100), doc.DefaultPageSettings);
+                        typeof(PrintDocument).GetMethod("OnPrintPage", flags).Invoke(doc, new object[] { e });
+                    }
+                    page.Save(stream, ImageFormat.Png);
+                    pages.Add(stream.ToArray());
+                }
+            } while (e.HasMorePages && pages.Count < 10);
+            return pages;
+        }
+
+        [Fact]
+        public void PrintedPageShowsTheAppointment()
+        {
+            schedule.Date = Day(4);
+            SchedulePrintDocument doc = new SchedulePrintDocument();
+            doc.Schedule = schedule;
+            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WeekView, ScheduleView.MonthView })
+            {
+                schedule.View = v;
+                schedule.Appointments.Clear();
+                List<byte[]> empty = PrintedPages(doc);
+                schedule.Appointments.Add(new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(11), "Viewing"));
+                List<byte[]> printed = PrintedPages(doc);
+                Assert.Equal(empty.Count, printed.Count);
+                Assert.NotEqual(empty[0], printed[0]);
             }
         }
 
