@@ -13,3 +13,10 @@ INSERT INTO tblABookEntityType (ABookEntityTypeName) VALUES ('Individual');
 INSERT INTO tblABookEntityType (ABookEntityTypeName) VALUES ('Company');
 INSERT INTO tblABookEntityType (ABookEntityTypeName) VALUES ('Entity');
 GO
+-- The category and priority the program keeps as its own (its lookup-table window lets no one edit category 0 or
+-- priority 0): a new to-do or appointment starts with them, and the to-do window saves what its lists show.
+INSERT INTO tblAppointmentCategories (AppointmentCategoryUC, CategoryName) VALUES (0, 'None');
+SET IDENTITY_INSERT tblPriorities ON;
+INSERT INTO tblPriorities (PriorityUC, Priority, PriorityOrder) VALUES (0, 'None', '0');
+SET IDENTITY_INSERT tblPriorities OFF;
+GO
