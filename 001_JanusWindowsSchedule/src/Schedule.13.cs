@@ -1265,7 +1265,7 @@ namespace Janus.Windows.Schedule
 					{
 						appointmentsLayoutDirty = true;
 						fullLayoutPending = true;
-						ShowWorkWeek(firstVisibleDate);
+						SetDate(currentDate);
 						return;
 					}
 

@@ -694,13 +694,13 @@ namespace Janus.Windows.Schedule
 		public ScheduleView View
 		{
 
-			get { return view; }
+			get { return previousView; }
 			set
 			{
 				// Undefined values are rejected before anything changes.
 				if (!Enum.IsDefined(typeof(ScheduleView), value))
 					throw new InvalidEnumArgumentException();
-				if (view != value)
+				if (previousView != value)
 				{
 					hourLayoutInvalid = true;
 					if (!CanChangeView())
@@ -799,22 +799,22 @@ namespace Janus.Windows.Schedule
 						this.dates._updateResult();
 
 					#region -> Set the workWeek property
-					// WorkWeek is laid out as a day view. zk keeps WorkWeek as the public value,
-					// while zj, which drives the layout, becomes DayView.
+					// WorkWeek is laid out as a day view. previousView keeps WorkWeek as the public value,
+					// while view, which drives the layout, becomes DayView.
 					if (value == ScheduleView.WorkWeek)
 					{
 						this.datesChanged = true;
 						value = ScheduleView.DayView;
-						this.view = ScheduleView.WorkWeek;
+						this.previousView = ScheduleView.WorkWeek;
 						this.appointmentsLayoutDirty = true;
 						filterApplied = true;
 						view = value;
-						this.UpdateWorkWeek(currentDate);
+						this.SetDate(currentDate);
 					}
 					else
 					{
 						this.datesChanged = false;
-						this.view = value;
+						this.previousView = value;
 					}
 					#endregion
 					view = value;
@@ -826,7 +826,7 @@ namespace Janus.Windows.Schedule
 					{
 						UpdateVisibleDates();
 					}
-					else if (view == ScheduleView.DayView)
+					else if (previousView == ScheduleView.DayView)
 					{
 						dates._updateResult();
 						CreateDayArea();

@@ -155,8 +155,6 @@ namespace Janus.Windows.Schedule
 
 		private void SetPendingDate(DateTime date) { this.currentDate = date.Date; this.appointmentsLayoutDirty = true; }
 		private void SynchronizeDateRange() { this.UpdateVisibleDates(); }
-		private void UpdateWorkWeek(DateTime date) { this.currentDate = date.Date; this.UpdateVisibleDates(); }
-		private void ShowWorkWeek(DateTime date) { this.UpdateWorkWeek(date); }
 		private void RebuildWeeks() { this.appointmentsLayoutDirty = true; this.UpdateLayout(null); }
 
 		/// Previous/next page of dates (day view: one visible-days page).

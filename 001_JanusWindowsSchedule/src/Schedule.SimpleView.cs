@@ -130,14 +130,14 @@ namespace Janus.Windows.Schedule
 		/// The first day the day, work-week or week view shows, and how many days it shows.
 		private DateTime SimpleFirstDay()
 		{
-			if (this.view == ScheduleView.DayView)
-				return this.currentDate.Date;
-			return this.view == ScheduleView.WorkWeek ? this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0) : this.GetFirstDayOfWeek(this.currentDate);
+			if (this.View == ScheduleView.WorkWeek)
+				return this.WeekStart(this.currentDate).AddDays(this.GetDay(this.firstDayOfWeek) == 0 ? 1 : 0);
+			return this.view == ScheduleView.DayView ? this.currentDate.Date : this.GetFirstDayOfWeek(this.currentDate);
 		}
 
 		private int SimpleDayCount()
 		{
-			return this.view == ScheduleView.DayView ? 1 : (this.view == ScheduleView.WorkWeek ? 5 : 7);
+			return this.View == ScheduleView.WorkWeek ? 5 : (this.view == ScheduleView.DayView ? 1 : 7);
 		}
 
 		/// A printed page draws the view as the screen does, into an area of the page: the month, or

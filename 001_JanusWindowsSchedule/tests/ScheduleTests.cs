@@ -180,7 +180,7 @@ namespace Janus.Windows.Schedule.Tests
         {
             schedule.Date = Day(4);
             schedule.Appointments.Add(new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A"));
-            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WeekView, ScheduleView.MonthView })
+            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WorkWeek, ScheduleView.WeekView, ScheduleView.MonthView })
             {
                 schedule.View = v;
                 using (var bmp = new System.Drawing.Bitmap(640, 480))
@@ -188,6 +188,9 @@ namespace Janus.Windows.Schedule.Tests
                 Application.DoEvents();
                 Assert.Equal(v, schedule.View);
                 Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
+                // The work week shows Monday 4 to Friday 8 of the date's week.
+                if (v == ScheduleView.WorkWeek)
+                    Assert.Equal(Day(8), schedule.GetDateAt(schedule.Width - 10, schedule.Height / 2));
             }
         }
 
@@ -225,7 +228,7 @@ namespace Janus.Windows.Schedule.Tests
             schedule.Date = Day(4);
             SchedulePrintDocument doc = new SchedulePrintDocument();
             doc.Schedule = schedule;
-            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WeekView, ScheduleView.MonthView })
+            foreach (ScheduleView v in new[] { ScheduleView.DayView, ScheduleView.WorkWeek, ScheduleView.WeekView, ScheduleView.MonthView })
             {
                 schedule.View = v;
                 schedule.Appointments.Clear();
