@@ -19,4 +19,8 @@ INSERT INTO tblAppointmentCategories (AppointmentCategoryUC, CategoryName) VALUE
 SET IDENTITY_INSERT tblPriorities ON;
 INSERT INTO tblPriorities (PriorityUC, Priority, PriorityOrder) VALUES (0, 'None', '0');
 SET IDENTITY_INSERT tblPriorities OFF;
+-- Outlook's importance Low, Normal and High is taken in and given back as priority 1, 2 and 3 (OutlookToDos).
+INSERT INTO tblPriorities (Priority, PriorityOrder) VALUES ('Low', '1');
+INSERT INTO tblPriorities (Priority, PriorityOrder) VALUES ('Normal', '2');
+INSERT INTO tblPriorities (Priority, PriorityOrder) VALUES ('High', '3');
 GO
