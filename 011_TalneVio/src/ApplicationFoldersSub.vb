@@ -53,10 +53,10 @@ Public Class TransactionsSubFolder
         Dim objSec As SRBusinessLogic.SRBLUserSecurity = New SRBusinessLogic.SRBLUserSecurity
 
         Dim canApproveFolder As Boolean
-        ' Above Standard with HideUnapprovedDeals equal to the string "True", the flag is true
+        ' Above Basic with HideUnapprovedDeals equal to the string "True", the flag is true
         ' only when the user can approve and showUnapproved is on. For example, a user who can
         ' approve but has showUnapproved off gets False. In every other case it is true.
-        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             If AdminSettings.DealStatusAndApprovalSettings.HideUnapprovedDeals = "True" Then
                 canApproveFolder = TalneVioApp.CanApprove
                 If canApproveFolder = True Then
@@ -75,9 +75,9 @@ Public Class TransactionsSubFolder
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
         DataProvider = New TalneVioDataSet
-        ' List data is merged only at Standard level. At any other level the grid is bound to
+        ' List data is merged only at Basic level. At any other level the grid is bound to
         ' a new, empty TalneVioDataSet.
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             ' CInt throws on a non-numeric entry type, so this folder must be given a numeric
             ' pFolderEntryType.
             DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
@@ -183,7 +183,7 @@ Public Class TransactionsFolder
         Dim objSec As SRBusinessLogic.SRBLUserSecurity = New SRBusinessLogic.SRBLUserSecurity
 
         Dim canApproveFolder As Boolean
-        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             If AdminSettings.DealStatusAndApprovalSettings.HideUnapprovedDeals = "True" Then
                 canApproveFolder = TalneVioApp.CanApprove
                 If canApproveFolder = True Then
@@ -202,7 +202,7 @@ Public Class TransactionsFolder
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
         DataProvider = New TalneVioDataSet
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
         End If
 
@@ -308,8 +308,8 @@ Public Class ToDoFolder
         Dim todoData As SRBusinessLogic.SRBLToDos = New SRBusinessLogic.SRBLToDos
         DataProvider = New TalneVioDataSet
 
-        If (SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro) Then
-            ' Only the current user's to-dos are requested, and only at Standard level. At
+        If (SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic) Then
+            ' Only the current user's to-dos are requested, and only at Basic level. At
             ' other levels the list stays empty.
             DataProvider.Merge(CType(todoData.GetToDoList(FenriLio.PublicVariables.CurrentUserID, False, False, False, False), DataSet))
         End If
@@ -484,9 +484,9 @@ Public Class PropertiesSubFolder
         Dim objSec As SRBusinessLogic.SRBLUserSecurity = New SRBusinessLogic.SRBLUserSecurity
         Dim canApproveFolder As Boolean
         canApproveFolder = TalneVioApp.CanApprove
-        ' Above Standard with HideUnapprovedDeals equal to "True", the flag follows
+        ' Above Basic with HideUnapprovedDeals equal to "True", the flag follows
         ' showUnapproved alone. In all other cases it is true.
-        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel > FenriLio.Enums.eSoftwareLevel.eBasic Then
             If AdminSettings.DealStatusAndApprovalSettings.HideUnapprovedDeals = "True" Then
                 If MainForm.showUnapproved Then
                     canApproveFolder = True
@@ -509,7 +509,7 @@ Public Class PropertiesSubFolder
         TalneVioApp.MainForm.UpdateProgressBar(15)
 
 
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro Then
+        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
             ' CInt throws on a non-numeric entry type, so the property class passed to the
             ' constructor must be numeric.
             DataProvider.Merge(propData.GetPropertyListByClass(CInt(mFolderEntryType), UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, False, FenriLio.PublicVariables.IdsForAllContactsLists, TalneVioApp.CanViewPrivateProperties, canApproveFolder, showUnitsOnMainScreen, 0))

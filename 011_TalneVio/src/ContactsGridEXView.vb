@@ -70,7 +70,7 @@ Public Class ContactsGridEXView
 
         'Grab the current selected view
         If (LayoutRefreshCall = True Or clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic) Then
-            layoutCurrentView = GridEX.FindLayout(TalneVioApp.ab.CurrentGridExLayoutView(0))
+            layoutCurrentView = GridEX.FindLayout(FolderView.LayoutName)
 
             TalneVioApp.MainForm.UpdateProgressBar(15)
             MyBase.OnFolderViewChanged()
@@ -186,7 +186,7 @@ Public Class ContactsGridEXView
             layoutCurrentView = GridEX.FindLayout(LayoutKey)
             GridEX.CurrentLayout = layoutCurrentView
             ' In SOHO mode OnFolderViewChanged sets CurrentLayout again from
-            ' ab.CurrentGridExLayoutView(0), replacing the layout set here.
+            ' the folder view's LayoutName, replacing the layout set here.
             OnFolderViewChanged()
         End If
 

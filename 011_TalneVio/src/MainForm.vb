@@ -84,6 +84,7 @@ Public Class MainForm
                 End If
                 ShowCurrentFolderView()
             Finally
+                HideProgressBar()
                 SetMouseCursorDefault()
             End Try
             SelectFolderNode(tvFolders.Nodes, Value)

@@ -73,7 +73,7 @@ Public Class PropertiesGridEXView
         ' A layout refresh, or software level 1, rebinds the existing data to the current layout.
         ' Otherwise the list is fetched again through the business layer.
         If LayoutRefreshCall = True Or clsSYSATRAGlobal.SoftwareLevel = 1 Then
-            Dim layout As Janus.Windows.GridEX.GridEXLayout = GridEX.FindLayout(TalneVioApp.ab.CurrentGridExLayoutView(1))
+            Dim layout As Janus.Windows.GridEX.GridEXLayout = GridEX.FindLayout(FolderView.LayoutName)
             MyBase.OnFolderViewChanged()
 
             ' This member name must match the designer DataMember and the table read in

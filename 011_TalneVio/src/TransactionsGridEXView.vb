@@ -76,7 +76,7 @@ Public Class TransactionsGridEXView
         End If
 
         If LayoutRefreshCall Then
-            Dim Layout As Janus.Windows.GridEX.GridEXLayout = GridEX.FindLayout(TalneVioApp.ab.CurrentGridExLayoutView(2))
+            Dim Layout As Janus.Windows.GridEX.GridEXLayout = GridEX.FindLayout(FolderView.LayoutName)
             TalneVioApp.MainForm.UpdateProgressBar(15)
 
             MyBase.OnFolderViewChanged()

@@ -73,11 +73,13 @@ Public Class frmErrorReport
 #Region "Button Click Event Handlers"
     Private Sub cmdNo_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNo.Click
         result = MsgBoxResult.No
+        Me.Close()
         Me.Dispose()
     End Sub
 
     Private Sub cmdOkay_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOkay.Click
         result = MsgBoxResult.Ok
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -86,6 +88,7 @@ Public Class frmErrorReport
         ' Only Yes stores the typed text. No and OK return the empty string set when the form
         ' opened.
         imoredetails = Trim(txtMoreDetails.Text)
+        Me.Close()
         Me.Dispose()
     End Sub
 #End Region
