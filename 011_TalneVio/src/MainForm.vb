@@ -116,9 +116,18 @@ Public Class MainForm
             End If
             view.FolderView = mCurrentFolder.CurrentView
         End If
-        pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso mCurrentFolder.CurrentView IsNot Nothing AndAlso mCurrentFolder.CurrentView.SearchPaneLocation <> SearchPaneLocation.Off
+        pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch
         BindReadingPane()
         OnCurrentItemChanged()
+    End Sub
+
+    ''' <summary>
+    ''' Enter in a quick search box runs the current view's search on the three boxes.
+    ''' </summary>
+    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSearch1.KeyDown, txtSearch2.KeyDown, txtSearch3.KeyDown
+        If e.KeyCode = Keys.Enter AndAlso CurrentContentView IsNot Nothing Then
+            CurrentContentView.Search(txtSearch1, txtSearch2, txtSearch3, Nothing, Nothing, Nothing, "")
+        End If
     End Sub
 
     ''' <summary>
