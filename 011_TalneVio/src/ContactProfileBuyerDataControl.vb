@@ -54,14 +54,7 @@ Partial Public Class ContactProfileBuyerDataControl
         SetupDropdowns()
 
         txtNotes.Text = Profile.ABookProfileNotes & ""
-        Dim SQL As String = "SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileStates) & ")") & " ORDER BY StateCode"
-        Functions.GridEx.FillGridExWithSql(gexStates, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileCities) & ")") & " ORDER BY City"
-        Functions.GridEx.FillGridExWithSql(gexCities, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileNeighborhoods) & ")") & " ORDER BY Neighborhood"
-        Functions.GridEx.FillGridExWithSql(gexNeighborhoods, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfilePropertyTypes) & ")") & " ORDER BY PropertyClassificationType"
-        Functions.GridEx.FillGridExWithSql(gexPropertyTypes, SQL, False, True, True, False, True, False, False, False, False)
+        ContactProfileInvestorDataControl.FillChosenLists(Profile, gexStates, gexCities, gexNeighborhoods, gexPropertyTypes)
 
         Dim profilebase As ZallaLix.clsAddressBookProfileBuyerInvestorBase = Profile
         chkNeeds1031.Checked = Functions.Misc.GetBooleanFromString(profilebase.Needs1031)
@@ -95,7 +88,7 @@ Partial Public Class ContactProfileBuyerDataControl
             txtNumFamiliesFrom.Text = profile2.NumFamiliesFrom & ""
             txtNumFamiliesTo.Text = profile2.NumFamiliesTo & ""
             ' Styles of home are kept on residential profiles only.
-            SQL = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType WHERE PropHouseTypeUC " & IIf(profile2.StylesOfHome = "", "= -1", " IN (" & SafeUCList(profile2.StylesOfHome) & ")") & " ORDER BY PropHouseType"
+            Dim SQL As String = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType WHERE PropHouseTypeUC " & IIf(profile2.StylesOfHome = "", "= -1", " IN (" & ContactProfileInvestorDataControl.SafeUCList(profile2.StylesOfHome) & ")") & " ORDER BY PropHouseType"
             Functions.GridEx.FillGridExWithSql(gexStylesOfHome, SQL, False, True, True, False, True, False, False, False, False)
 
         End If
@@ -258,8 +251,8 @@ Partial Public Class ContactProfileBuyerDataControl
         Dim StateList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(displaysource, "HiddenUC", False, "", False, ",", False)
         Dim CityList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
         Dim SQLUpdate As String = ""
-        If StateList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "StateUC IN(" & SafeUCList(StateList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
-        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "CityUC IN(" & SafeUCList(CityList) & ")")
+        If StateList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "StateUC IN(" & ContactProfileInvestorDataControl.SafeUCList(StateList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
+        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "CityUC IN(" & ContactProfileInvestorDataControl.SafeUCList(CityList) & ")")
         ' A state stays listed if it was picked or if a city still chosen belongs to it.
         gexStates.DataSource = Functions.Data.GetDataTable("SELECT DISTINCT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState LEFT JOIN tblCity ON tblState.StateUC=tblCity.StateUC_FK WHERE " & IIf(SQLUpdate = "", "StateUC=-1", SQLUpdate) & " ORDER BY Coalesce(StateCode, '') + '-' + Coalesce(State, '')", False)
         gexStates.Refetch()
@@ -271,15 +264,15 @@ Partial Public Class ContactProfileBuyerDataControl
         Dim stateuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexStates.DataSource, "HiddenUC", False, "", False, ",", False)
         ' Cities are offered only for the chosen states.
         If stateuclist = "" Then MsgBoxes.StandardWarning("You must choose States, before you are able to choose Cities!", "TalneVio") : Return
-        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE StateUC_FK IN(" & SafeUCList(stateuclist) & ") ORDER BY City", False)
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE StateUC_FK IN(" & ContactProfileInvestorDataControl.SafeUCList(stateuclist) & ") ORDER BY City", False)
         Dim displaysource As DataTable = gexCities.DataSource.copy
         frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Cities", False, False, "", "", False, False, False, "", False, "")
         ' A city stays listed if it was picked or if a neighborhood still chosen belongs to it.
         Dim CityList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(displaysource, "HiddenUC", False, "", False, ",", False)
         Dim NeighborhoodList As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexNeighborhoods.DataSource, "HiddenUC", False, "", False, ",", False)
         Dim SQLUpdate As String = ""
-        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "CityUC IN(" & SafeUCList(CityList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
-        If NeighborhoodList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "NeighborhoodUC IN(" & SafeUCList(NeighborhoodList) & ")")
+        If CityList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhere(SQLUpdate, "CityUC IN(" & ContactProfileInvestorDataControl.SafeUCList(CityList) & ")", Functions.SQLFormat.eConjuctionOperator.AndOP)
+        If NeighborhoodList <> "" Then SQLUpdate = Functions.SQLFormat.AddToWhereOR(SQLUpdate, "NeighborhoodUC IN(" & ContactProfileInvestorDataControl.SafeUCList(NeighborhoodList) & ")")
         gexCities.DataSource = Functions.Data.GetDataTable("SELECT DISTINCT CityUC as HiddenUC, City as Display FROM tblCity LEFT JOIN tblNeighborhood ON tblCity.CityUC=tblNeighborhood.CityUC_FK WHERE " & IIf(SQLUpdate = "", "CityUC=-1", SQLUpdate) & " ORDER BY City", False)
         gexCities.Refetch()
 
@@ -290,7 +283,7 @@ Partial Public Class ContactProfileBuyerDataControl
         Dim cityuclist As String = Functions.Data.GetCommaSeparatedStringFromDataTable(gexCities.DataSource, "HiddenUC", False, "", False, ",", False)
         ' Neighborhoods are offered only for the chosen cities.
         If cityuclist = "" Then MsgBoxes.StandardWarning("You must choose Cities, before you are able to choose Neighborhoods!", "TalneVio") : Return
-        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE CityUC_FK IN(" & SafeUCList(cityuclist) & ") ORDER BY Neighborhood", False)
+        Dim datasource As DataTable = Functions.Data.GetDataTable("SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE CityUC_FK IN(" & ContactProfileInvestorDataControl.SafeUCList(cityuclist) & ") ORDER BY Neighborhood", False)
         Dim displaysource As DataTable = gexNeighborhoods.DataSource.copy
         frmChoose.OpenChooseFormWithSearch(datasource, displaysource, "HiddenUC", 0, "Neighborhoods", False, False, "", "", False, False, False, "", False, "")
         gexNeighborhoods.DataSource = displaysource
@@ -321,16 +314,5 @@ Partial Public Class ContactProfileBuyerDataControl
         If Not MsgBoxes.IsValidNumericRangeTo(Me.txtSqFtFrom.Value & "", Me.txtSqFtTo.Value & "", "SqFt") Then e.Cancel = True
     End Sub
 
-    'Keeps only the whole numbers of a comma separated key list, so the list is safe to put in an IN clause
-    Private Shared Function SafeUCList(ByVal uclist As String) As String
-        Dim items As New ArrayList
-        For Each item As String In (uclist & "").Split(","c)
-            Dim uc As Long
-            If Long.TryParse(item.Trim(), uc) Then items.Add(uc.ToString())
-        Next
-        ' "-1" keeps the IN clause valid when nothing parses.
-        If items.Count = 0 Then Return "-1"
-        Return String.Join(",", CType(items.ToArray(GetType(String)), String()))
-    End Function
 
 End Class

@@ -47,16 +47,7 @@ Partial Public Class ContactProfileInvestorDataControl
         SetupDropdowns()
 
         txtNotes.Text = Profile.ABookProfileNotes & ""
-        ' An empty key list becomes "= -1" instead of "IN ()", which would not be valid SQL.
-        ' Stored keys pass through SafeUCList before they are put into the query.
-        Dim SQL As String = "SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileStates) & ")") & " ORDER BY StateCode"
-        Functions.GridEx.FillGridExWithSql(gexStates, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileCities) & ")") & " ORDER BY City"
-        Functions.GridEx.FillGridExWithSql(gexCities, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileNeighborhoods) & ")") & " ORDER BY Neighborhood"
-        Functions.GridEx.FillGridExWithSql(gexNeighborhoods, SQL, False, True, True, False, True, False, False, False, False)
-        SQL = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfilePropertyTypes) & ")") & " ORDER BY PropertyClassificationType"
-        Functions.GridEx.FillGridExWithSql(gexPropertyTypes, SQL, False, True, True, False, True, False, False, False, False)
+        FillChosenLists(Profile, gexStates, gexCities, gexNeighborhoods, gexPropertyTypes)
 
         ' Both investor types are read through this base type for the fields they share.
         Dim profilebase As clsAddressBookProfileBuyerInvestorBase = Profile
@@ -94,7 +85,7 @@ Partial Public Class ContactProfileInvestorDataControl
             txtNumFamiliesTo.Text = profile2.NumFamiliesTo & ""
             ' Styles of home are only kept on residential profiles, so this grid is filled
             ' only here.
-            SQL = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType WHERE PropHouseTypeUC " & IIf(profile2.StylesOfHome = "", "= -1", " IN (" & SafeUCList(profile2.StylesOfHome) & ")") & " ORDER BY PropHouseType"
+            Dim SQL As String = "SELECT PropHouseTypeUC AS HiddenUC, PropHouseType AS Display FROM tblPropHouseType WHERE PropHouseTypeUC " & IIf(profile2.StylesOfHome = "", "= -1", " IN (" & SafeUCList(profile2.StylesOfHome) & ")") & " ORDER BY PropHouseType"
             Functions.GridEx.FillGridExWithSql(gexStylesOfHome, SQL, False, True, True, False, True, False, False, False, False)
 
             txtMinIRR.Text = profile2.MinIRR
@@ -342,8 +333,24 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
+    ''' <summary>
+    ''' Fills the grids of the states, cities, neighborhoods and property types a buyer's or investor's profile holds.
+    ''' </summary>
+    Friend Shared Sub FillChosenLists(ByVal Profile As clsAddressBookProfile, ByVal gexStates As Janus.Windows.GridEX.GridEX, ByVal gexCities As Janus.Windows.GridEX.GridEX, ByVal gexNeighborhoods As Janus.Windows.GridEX.GridEX, ByVal gexPropertyTypes As Janus.Windows.GridEX.GridEX)
+        ' An empty key list becomes "= -1" instead of "IN ()", which would not be valid SQL.
+        ' Stored keys pass through SafeUCList before they are put into the query.
+        Dim SQL As String = "SELECT StateUC as HiddenUC, Coalesce(StateCode, '') + '-' + Coalesce(State, '') as Display FROM tblState WHERE StateUC " & IIf(Profile.ABookProfileStates = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileStates) & ")") & " ORDER BY StateCode"
+        Functions.GridEx.FillGridExWithSql(gexStates, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT CityUC as HiddenUC, City as Display FROM tblCity WHERE CityUC " & IIf(Profile.ABookProfileCities = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileCities) & ")") & " ORDER BY City"
+        Functions.GridEx.FillGridExWithSql(gexCities, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT NeighborhoodUC as HiddenUC, Neighborhood as Display FROM tblNeighborhood WHERE NeighborhoodUC " & IIf(Profile.ABookProfileNeighborhoods = "", "= -1", " IN (" & SafeUCList(Profile.ABookProfileNeighborhoods) & ")") & " ORDER BY Neighborhood"
+        Functions.GridEx.FillGridExWithSql(gexNeighborhoods, SQL, False, True, True, False, True, False, False, False, False)
+        SQL = "SELECT PropertyClassificationUC as HiddenUC, PropertyClassificationType as Display FROM tblPropertyClassification WHERE PropertyClassificationUC " & IIf(Profile.ABookProfilePropertyTypes = "", "= -1", "IN (" & SafeUCList(Profile.ABookProfilePropertyTypes) & ")") & " ORDER BY PropertyClassificationType"
+        Functions.GridEx.FillGridExWithSql(gexPropertyTypes, SQL, False, True, True, False, True, False, False, False, False)
+    End Sub
+
     'Keeps only the whole numbers of a comma separated key list, so the list is safe to put in an IN clause
-    Private Shared Function SafeUCList(ByVal uclist As String) As String
+    Friend Shared Function SafeUCList(ByVal uclist As String) As String
         ' Only whole numbers are kept, so any text in the stored list never reaches the SQL.
         Dim items As New ArrayList
         For Each item As String In (uclist & "").Split(","c)
