@@ -6,10 +6,6 @@ Imports Xunit
 ''' </summary>
 Public Class GridViewTests
 
-    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
-        Return owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing)
-    End Function
-
     ' The Contacts folder lists the database's contacts; moving the current row moves the reading
     ' pane to that contact. The To Do folder's view saved in the layout file comes back in a new
     ' folder with the columns, widths and sort of its layout.
@@ -30,7 +26,7 @@ Public Class GridViewTests
 
         grid.Row = rows.Single(Function(r) r.Cells("ABookFileAs").Text = "Grid A " & userID).Position
         grid.Row = b.Position
-        Assert.Equal(CStr(ucs(1)), CType(Member(main.CurrentFolder.PreviewControl, "txtHoldUniqueCode"), Control).Text)
+        Assert.Equal(CStr(ucs(1)), CType(EventHandlerTests.Member(main.CurrentFolder.PreviewControl, "txtHoldUniqueCode"), Control).Text)
 
         ' The layout file (SRApp.nws) keeps the To Do folder on its Completed view.
         For Each done As Boolean In {True, False}

@@ -33,9 +33,9 @@ Public Class ReportAndLicenceTests
         Dim result As DialogResult = StartTests.Play(f, seen,
             Sub()
                 For Each box As String() In {({"txtLicenseKey1", "ABCD"}), ({"txtLicenseKey2", "EFGH"}), ({"txtLicenseKey3", "IJKL"})}
-                    StartTests.Member(f, box(0)).Text = box(1)
+                    EventHandlerTests.Member(f, box(0)).Text = box(1)
                 Next
-                StartTests.Click(f, "cmdRegister")
+                EventHandlerTests.Click(f, "cmdRegister")
             End Sub,
             Sub() f.Close())
         Assert.Equal(DialogResult.Cancel, result)

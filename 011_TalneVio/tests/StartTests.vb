@@ -29,14 +29,6 @@ Public Class StartTests
         ZallaLix.Global.PublicVariables.AdminSettings = (New SRBusinessLogic.SRBLAdmin).GetAdminSettings()
     End Sub
 
-    Friend Shared Function Member(ByVal owner As Object, ByVal name As String) As Control
-        Return CType(owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing), Control)
-    End Function
-
-    Friend Shared Sub Click(ByVal owner As Object, ByVal button As String)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Member(owner, button), {EventArgs.Empty})
-    End Sub
-
     ' Shows a window modally as the start does and plays the user on it, one step per tick; a message
     ' box shown meanwhile is read and closed (its text is kept in seen).
     Friend Shared Function Play(ByVal f As Form, ByVal seen As List(Of String), ByVal ParamArray steps() As Action) As DialogResult
@@ -77,20 +69,20 @@ Public Class StartTests
             Sub()
                 ' The company panel's name boxes are mirrored into the user's on leaving them.
                 For Each field As String() In {({"txtFirstName1", "Ann"}), ({"txtLastName1", "Baker"})}
-                    Member(f, field(0)).Text = field(1)
-                    GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Member(f, field(0)), {EventArgs.Empty})
+                    EventHandlerTests.Member(f, field(0)).Text = field(1)
+                    GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(EventHandlerTests.Member(f, field(0)), {EventArgs.Empty})
                 Next
                 For Each field As String() In {({"txtCompany", "Acme Realty"}), ({"txtCoInitials", "AR"}),
                         ({"txtAddress", "1 Main St"}), ({"txtCity", "Springfield"}), ({"txtState", "IL"}), ({"txtZip", "62701"}), ({"txtEmail", "ann@acme.test"})}
-                    Member(f, field(0)).Text = field(1)
+                    EventHandlerTests.Member(f, field(0)).Text = field(1)
                 Next
-                Click(f, "cmdCompanyNext")
+                EventHandlerTests.Click(f, "cmdCompanyNext")
             End Sub,
             Sub()
-                Member(f, "txtLogin").Text = login
-                Member(f, "txtPassword").Text = "secret"
-                Member(f, "txtConfirmPassword").Text = "secret"
-                Click(f, "cmdDone")
+                EventHandlerTests.Member(f, "txtLogin").Text = login
+                EventHandlerTests.Member(f, "txtPassword").Text = "secret"
+                EventHandlerTests.Member(f, "txtConfirmPassword").Text = "secret"
+                EventHandlerTests.Click(f, "cmdDone")
             End Sub)
     End Function
 
@@ -121,11 +113,11 @@ Public Class StartTests
         Dim login As New frmLogin
         Dim result As DialogResult = Play(login, seen,
             Sub()
-                Member(login, "txtUserID").Text = "ann"
-                Member(login, "txtPassword").Text = "wrong"
-                Click(login, "cmdLogin")
+                EventHandlerTests.Member(login, "txtUserID").Text = "ann"
+                EventHandlerTests.Member(login, "txtPassword").Text = "wrong"
+                EventHandlerTests.Click(login, "cmdLogin")
             End Sub,
-            Sub() Click(login, "cmdCancel"))
+            Sub() EventHandlerTests.Click(login, "cmdCancel"))
         Assert.Equal(DialogResult.Cancel, result)
         Assert.Equal({"Invalid Username and/or Password!"}, seen)
         Assert.Equal("", FenriLio.PublicVariables.CurrentUserID)
