@@ -5,8 +5,7 @@ using System.Drawing;
 namespace Janus.Windows.Schedule
 {
 	// The print document's layout steps its drawing code calls: all-day boxes queued and placed per
-	// day, the per-view and month preparations. They reuse the day-view and week-view preparation
-	// that exist (PreparePrintDayView, PrepareWeekView, PrepareAllDayAppointments).
+	// day, the week appointments, and the view drawn into the page by the Schedule's own rendering.
 	public partial class SchedulePrintDocument
 	{
 		private const int AllDayBoxHeight = 18;
@@ -42,24 +41,6 @@ namespace Janus.Windows.Schedule
 			Rectangle r = box.Bounds;
 			int height = r.Height > 0 ? r.Height : AllDayBoxHeight;
 			box.Bounds = new Rectangle(left, r.Top, Math.Max(0, width), height);
-		}
-
-		/// The all-day appointments of one printed day column.
-		private void PrepareDayViewContent(DayColumn day)
-		{
-			this.PrepareAllDayAppointments(null, day);
-		}
-
-		/// Several days on one page: the day view is laid out once for all columns.
-		private void PreparePerView(Graphics g)
-		{
-			this.PreparePrintDayView(g);
-		}
-
-		/// Month pages are laid out week row by week row, as the week view is.
-		private void PrepareMonthView(Graphics g)
-		{
-			this.PrepareWeekView(g);
 		}
 
 		/// Week appointments are placed when each day cell is drawn.
