@@ -149,7 +149,7 @@ Public Class StartTests
     ' The start as the README's command makes it: the settings written by the program's own writers
     ' (SRConfig.xml in the data folder, the registry's NetworkServer), TalneVio.exe started by mono
     ' with the login the first start hands on to its restart; the main window is titled with the
-    ' user's name and (Demo).
+    ' user's name, the demo's edition (Basic) and (Demo).
     <Fact>
     Public Sub TheStartOpensTheMainWindowTitledWithTheUserAndDemo()
         FreshDatabase()
@@ -188,6 +188,6 @@ Public Class StartTests
                 End Try
             Next
         End Try
-        Assert.Contains("TalneVio - Ann Baker -  (Demo)", names)
+        Assert.Contains("TalneVio - Ann Baker - Basic Edition (Demo)", names)
     End Sub
 End Class
