@@ -35,9 +35,10 @@ Public Class SRBLUserSecurityTests
     End Sub
 
     ' The first user as the program's start makes it (frmStartup), then logging in, against the
-    ' SQL Server stand-in and the installed database.
+    ' SQL Server stand-in and the installed database; logged in, the first user (group Admin) holds
+    ' every right, read as the login reads them.
     <Fact>
-    Public Sub CreatedUserLogsInWithItsPasswordOnly()
+    Public Sub CreatedUserLogsInWithItsPasswordOnlyAndHoldsTheAdminRights()
         SRBLCommissionsTests.UseStandIn()
         Dim userID As String = "u" & New Random().Next(100000, 999999)
         Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Jane", .LastName = "Doe", .WhoEntered = userID}
@@ -47,6 +48,10 @@ Public Class SRBLUserSecurityTests
         Assert.Throws(Of SRBLExceptionUserNameAndPasswordMismatch)(Function() bl.AuthenticateUser(userID, "Secret"))
         Assert.Throws(Of SRBLExceptionUserNameAndPasswordMismatch)(Function() bl.AuthenticateUser(userID & "x", "secret"))
         Assert.Throws(Of SRBLExceptionUserNameAlreadyExists)(Function() bl.CreateUser(userID, "other", "Admin", contact, True, "", "", Nothing))
+        Dim rights As DataSet = (New ZallaLix.SYSATRAUserSecurity("TalneVio LLC", "TalneVio")).GetSecurityRights(userID, "")
+        For Each right As FenriLio.Enums.eSecurityRight In [Enum].GetValues(GetType(FenriLio.Enums.eSecurityRight))
+            Assert.True(bl.HasSecurityRight(rights, right), right.ToString)
+        Next
     End Sub
 
     ' The user made by ID, password and group only (frmLogon) is stored, with its password.

@@ -88,6 +88,8 @@ Public Class ContactProceduresTests
         activity.ABActivityDateTimeEntered = "2/3/2026"
         ab.SaveActivity(activity)
         Assert.Equal("Left a message", ab.GetActivityList(uc).Rows(0)("Comments"))
+        ' the activity list's edit opens the activity its row's Hidden_UC names
+        Assert.Equal("Left a message", ab.GetActivity(CInt(ab.GetActivityList(uc).Rows(0)("Hidden_UC"))).ABActivityNotes)
 
         ab.DeleteContact(uc, "agent1")
         Assert.DoesNotContain(ab.GetContacts("TESTBUY", "", Nothing, "").Tables(0).Select(), Function(r) CLng(r("ABookUniqueCode")) = uc)

@@ -1525,7 +1525,7 @@ CREATE TABLE [dbo].[tblPriorities] (
 GO
 
 CREATE TABLE [dbo].[tblProcSchedTypes] (
-	[ProcSchedTypeUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[ProcSchedUC] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
 	[ProcSchedTypeEvent] varchar(255) NULL
 )
 GO

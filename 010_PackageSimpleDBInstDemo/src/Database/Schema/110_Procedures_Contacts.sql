@@ -1910,7 +1910,7 @@ GO
 CREATE PROCEDURE usp_GetABookActivityList
 	@ABookUniqueCode int
 AS
-SELECT A.ABActivityUC AS Hidden_ABActivityUC,
+SELECT A.ABActivityUC AS Hidden_UC,
 	T.ActivityTypeDescription AS ABActivityType,
 	A.ABActivityDateTimeEntered,
 	A.ABActivityWhoEnteredUserLogin_FK AS [User],
