@@ -28,6 +28,62 @@ Partial Class MainForm
     Friend WithEvents cmdNew As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents cmdEdit As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents cmdDelete As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents tbMenu As Janus.Windows.UI.CommandBars.UICommandBar
+    Friend WithEvents cmdFile As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdPrintPreview As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdPrint As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdExportToExcel As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator1 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdChangePassword As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator2 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdExit As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdView As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdCurrentView As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdShowFields As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdShowUnapproved As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdTools As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindPeople As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindBuyers As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindInvestors As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindLenders As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindTenants As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdFindTransactions As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdProfileWizard As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdDuplicateContacts As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator3 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdImportFromExcel As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdAssignLeads As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdMyLeads As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdEmailDocProcess As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdOutlook As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdOutlookContacts As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator4 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdImportAppointments As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdExportAppointments As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdSyncAppointments As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator5 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdImportToDos As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdExportToDos As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdSyncToDos As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdReports As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdContactReport As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdPropertyReport As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdTransactionReport As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator6 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdAdminOptions As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdUserAccounts As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdSecurity As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents Separator7 As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdCompanyDocs As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdDocumentTemplates As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdEmailTemplates As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdActionPlanTemplates As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdChangeTeam As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdHelp As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdSRHelp As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdAbout As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdUpgrades As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents sessionTimer As System.Windows.Forms.Timer
     Friend WithEvents tvFolders As System.Windows.Forms.TreeView
     Friend WithEvents splFolders As System.Windows.Forms.Splitter
     Friend WithEvents pnlContent As System.Windows.Forms.Panel
@@ -52,6 +108,62 @@ Partial Class MainForm
         Me.cmdNew = New Janus.Windows.UI.CommandBars.UICommand("cmdNew", "&New")
         Me.cmdEdit = New Janus.Windows.UI.CommandBars.UICommand("cmdEdit", "&Open")
         Me.cmdDelete = New Janus.Windows.UI.CommandBars.UICommand("cmdDelete", "&Delete")
+        Me.tbMenu = New Janus.Windows.UI.CommandBars.UICommandBar
+        Me.cmdFile = New Janus.Windows.UI.CommandBars.UICommand("cmdFile", "&File")
+        Me.cmdPrintPreview = New Janus.Windows.UI.CommandBars.UICommand("cmdPrintPreview", "Print Preview")
+        Me.cmdPrint = New Janus.Windows.UI.CommandBars.UICommand("cmdPrint", "&Print...")
+        Me.cmdExportToExcel = New Janus.Windows.UI.CommandBars.UICommand("cmdExportToExcel", "Export to Excel")
+        Me.Separator1 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdChangePassword = New Janus.Windows.UI.CommandBars.UICommand("cmdChangePassword", "Change My Password")
+        Me.Separator2 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdExit = New Janus.Windows.UI.CommandBars.UICommand("cmdExit", "&Exit")
+        Me.cmdView = New Janus.Windows.UI.CommandBars.UICommand("cmdView", "&View")
+        Me.cmdCurrentView = New Janus.Windows.UI.CommandBars.UICommand("cmdCurrentView", "Current View")
+        Me.cmdShowFields = New Janus.Windows.UI.CommandBars.UICommand("cmdShowFields", "Show Fields")
+        Me.cmdShowUnapproved = New Janus.Windows.UI.CommandBars.UICommand("cmdShowUnapproved", "Show Unapproved Deals and Properties")
+        Me.cmdTools = New Janus.Windows.UI.CommandBars.UICommand("cmdTools", "&Tools")
+        Me.cmdFindPeople = New Janus.Windows.UI.CommandBars.UICommand("cmdFindPeople", "Find People")
+        Me.cmdFindBuyers = New Janus.Windows.UI.CommandBars.UICommand("cmdFindBuyers", "Buyers")
+        Me.cmdFindInvestors = New Janus.Windows.UI.CommandBars.UICommand("cmdFindInvestors", "Investors")
+        Me.cmdFindLenders = New Janus.Windows.UI.CommandBars.UICommand("cmdFindLenders", "Lenders")
+        Me.cmdFindTenants = New Janus.Windows.UI.CommandBars.UICommand("cmdFindTenants", "Tenants")
+        Me.cmdFindTransactions = New Janus.Windows.UI.CommandBars.UICommand("cmdFindTransactions", "Find Transactions")
+        Me.cmdProfileWizard = New Janus.Windows.UI.CommandBars.UICommand("cmdProfileWizard", "Contact Profile Wizard")
+        Me.cmdDuplicateContacts = New Janus.Windows.UI.CommandBars.UICommand("cmdDuplicateContacts", "Duplicate Contacts")
+        Me.Separator3 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdImportFromExcel = New Janus.Windows.UI.CommandBars.UICommand("cmdImportFromExcel", "Import From Excel")
+        Me.cmdAssignLeads = New Janus.Windows.UI.CommandBars.UICommand("cmdAssignLeads", "Assign Leads")
+        Me.cmdMyLeads = New Janus.Windows.UI.CommandBars.UICommand("cmdMyLeads", "My Leads")
+        Me.cmdEmailDocProcess = New Janus.Windows.UI.CommandBars.UICommand("cmdEmailDocProcess", "Email and Document Processing")
+        Me.cmdOutlook = New Janus.Windows.UI.CommandBars.UICommand("cmdOutlook", "Outlook")
+        Me.cmdOutlookContacts = New Janus.Windows.UI.CommandBars.UICommand("cmdOutlookContacts", "Contacts")
+        Me.Separator4 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdImportAppointments = New Janus.Windows.UI.CommandBars.UICommand("cmdImportAppointments", "Import Appointments")
+        Me.cmdExportAppointments = New Janus.Windows.UI.CommandBars.UICommand("cmdExportAppointments", "Export Appointments")
+        Me.cmdSyncAppointments = New Janus.Windows.UI.CommandBars.UICommand("cmdSyncAppointments", "Synchronize Appointments")
+        Me.Separator5 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdImportToDos = New Janus.Windows.UI.CommandBars.UICommand("cmdImportToDos", "Import To-Dos")
+        Me.cmdExportToDos = New Janus.Windows.UI.CommandBars.UICommand("cmdExportToDos", "Export To-Dos")
+        Me.cmdSyncToDos = New Janus.Windows.UI.CommandBars.UICommand("cmdSyncToDos", "Synchronize To-Dos")
+        Me.cmdReports = New Janus.Windows.UI.CommandBars.UICommand("cmdReports", "Reports")
+        Me.cmdContactReport = New Janus.Windows.UI.CommandBars.UICommand("cmdContactReport", "Contacts")
+        Me.cmdPropertyReport = New Janus.Windows.UI.CommandBars.UICommand("cmdPropertyReport", "Properties")
+        Me.cmdTransactionReport = New Janus.Windows.UI.CommandBars.UICommand("cmdTransactionReport", "Transactions")
+        Me.Separator6 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdAdminOptions = New Janus.Windows.UI.CommandBars.UICommand("cmdAdminOptions", "Admin Options...")
+        Me.cmdUserAccounts = New Janus.Windows.UI.CommandBars.UICommand("cmdUserAccounts", "User Accounts...")
+        Me.cmdSecurity = New Janus.Windows.UI.CommandBars.UICommand("cmdSecurity", "Security and Permissions...")
+        Me.Separator7 = New Janus.Windows.UI.CommandBars.UICommand("Separator")
+        Me.cmdCompanyDocs = New Janus.Windows.UI.CommandBars.UICommand("cmdCompanyDocs", "Main Company Docs && Websites")
+        Me.cmdDocumentTemplates = New Janus.Windows.UI.CommandBars.UICommand("cmdDocumentTemplates", "Document Templates")
+        Me.cmdEmailTemplates = New Janus.Windows.UI.CommandBars.UICommand("cmdEmailTemplates", "Email Templates")
+        Me.cmdActionPlanTemplates = New Janus.Windows.UI.CommandBars.UICommand("cmdActionPlanTemplates", "Action Plan Templates")
+        Me.cmdChangeTeam = New Janus.Windows.UI.CommandBars.UICommand("cmdChangeTeam", "Change Team")
+        Me.cmdHelp = New Janus.Windows.UI.CommandBars.UICommand("cmdHelp", "&Help")
+        Me.cmdSRHelp = New Janus.Windows.UI.CommandBars.UICommand("cmdSRHelp", "TalneVio Help")
+        Me.cmdAbout = New Janus.Windows.UI.CommandBars.UICommand("cmdAbout", "About")
+        Me.cmdUpgrades = New Janus.Windows.UI.CommandBars.UICommand("cmdUpgrades", "Upgrades")
+        Me.sessionTimer = New System.Windows.Forms.Timer(Me.components)
         Me.tvFolders = New System.Windows.Forms.TreeView
         Me.splFolders = New System.Windows.Forms.Splitter
         Me.pnlContent = New System.Windows.Forms.Panel
@@ -67,24 +179,25 @@ Partial Class MainForm
         CType(Me.commandManager, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TopRebar1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.tbStandard, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tbMenu, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlSearch.SuspendLayout()
         Me.StatusBar1.SuspendLayout()
         Me.SuspendLayout()
         '
         'commandManager
         '
-        Me.commandManager.CommandBars.AddRange(New Janus.Windows.UI.CommandBars.UICommandBar() {Me.tbStandard})
-        Me.commandManager.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdNew, Me.cmdEdit, Me.cmdDelete})
+        Me.commandManager.CommandBars.AddRange(New Janus.Windows.UI.CommandBars.UICommandBar() {Me.tbStandard, Me.tbMenu})
+        Me.commandManager.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdNew, Me.cmdEdit, Me.cmdDelete, Me.cmdFile, Me.cmdView, Me.cmdTools, Me.cmdHelp})
         Me.commandManager.ContainerControl = Me
         Me.commandManager.TopRebar = Me.TopRebar1
         '
         'TopRebar1
         '
-        Me.TopRebar1.CommandBars.AddRange(New Janus.Windows.UI.CommandBars.UICommandBar() {Me.tbStandard})
+        Me.TopRebar1.CommandBars.AddRange(New Janus.Windows.UI.CommandBars.UICommandBar() {Me.tbStandard, Me.tbMenu})
         Me.TopRebar1.CommandManager = Me.commandManager
         Me.TopRebar1.Dock = System.Windows.Forms.DockStyle.Top
         Me.TopRebar1.Name = "TopRebar1"
-        Me.TopRebar1.Size = New System.Drawing.Size(792, 28)
+        Me.TopRebar1.Size = New System.Drawing.Size(792, 52)
         '
         'tbStandard
         '
@@ -92,6 +205,35 @@ Partial Class MainForm
         Me.tbStandard.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdNew, Me.cmdEdit, Me.cmdDelete})
         Me.tbStandard.Key = "tbStandard"
         Me.tbStandard.Name = "tbStandard"
+        '
+        'tbMenu
+        '
+        Me.tbMenu.CommandBarType = Janus.Windows.UI.CommandBars.CommandBarType.Menu
+        Me.tbMenu.CommandManager = Me.commandManager
+        Me.tbMenu.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdFile, Me.cmdView, Me.cmdTools, Me.cmdHelp})
+        Me.tbMenu.Key = "tbMenu"
+        Me.tbMenu.Name = "tbMenu"
+        '
+        'menu commands
+        '
+        Me.Separator1.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.Separator2.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.cmdFile.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdPrintPreview, Me.cmdPrint, Me.cmdExportToExcel, Me.Separator1, Me.cmdChangePassword, Me.Separator2, Me.cmdExit})
+        Me.cmdView.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdCurrentView, Me.cmdShowFields, Me.cmdShowUnapproved})
+        Me.cmdFindPeople.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdFindBuyers, Me.cmdFindInvestors, Me.cmdFindLenders, Me.cmdFindTenants})
+        Me.Separator3.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.Separator4.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.Separator5.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.cmdOutlook.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdOutlookContacts, Me.Separator4, Me.cmdImportAppointments, Me.cmdExportAppointments, Me.cmdSyncAppointments, Me.Separator5, Me.cmdImportToDos, Me.cmdExportToDos, Me.cmdSyncToDos})
+        Me.cmdReports.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdContactReport, Me.cmdPropertyReport, Me.cmdTransactionReport})
+        Me.Separator6.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.Separator7.CommandType = Janus.Windows.UI.CommandBars.CommandType.Separator
+        Me.cmdTools.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdFindPeople, Me.cmdFindTransactions, Me.cmdProfileWizard, Me.cmdDuplicateContacts, Me.Separator3, Me.cmdImportFromExcel, Me.cmdAssignLeads, Me.cmdMyLeads, Me.cmdEmailDocProcess, Me.cmdOutlook, Me.cmdReports, Me.Separator6, Me.cmdAdminOptions, Me.cmdUserAccounts, Me.cmdSecurity, Me.Separator7, Me.cmdCompanyDocs, Me.cmdDocumentTemplates, Me.cmdEmailTemplates, Me.cmdActionPlanTemplates, Me.cmdChangeTeam})
+        Me.cmdHelp.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdSRHelp, Me.cmdAbout, Me.cmdUpgrades})
+        '
+        'sessionTimer
+        '
+        Me.sessionTimer.Interval = 60000
         '
         'tvFolders
         '
@@ -193,6 +335,7 @@ Partial Class MainForm
         CType(Me.commandManager, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TopRebar1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.tbStandard, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.tbMenu, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlSearch.ResumeLayout(False)
         Me.StatusBar1.ResumeLayout(False)
         Me.StatusBar1.PerformLayout()

@@ -50,6 +50,8 @@ Public Class MainForm
         If tvFolders.Nodes.Count > 0 Then
             CurrentFolder = CType(tvFolders.Nodes(0).Tag, ApplicationFolder)
         End If
+        TalneVioApp.ab.LoadCalendar()
+        OfferMenuCommands()
     End Sub
 
     Private Sub AddFolderNode(ByVal nodes As TreeNodeCollection, ByVal folder As ApplicationFolder)
@@ -117,6 +119,7 @@ Public Class MainForm
             view.FolderView = mCurrentFolder.CurrentView
         End If
         pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch
+        FillViewCommands()
         BindReadingPane()
         OnCurrentItemChanged()
     End Sub
@@ -281,6 +284,224 @@ Public Class MainForm
     Public Sub SetMouseCursorDefault()
         Me.Cursor = Cursors.Default
         Cursor.Current = Cursors.Default
+    End Sub
+#End Region
+
+#Region "Menus"
+    Private mFolderViews As New Dictionary(Of String, FolderView)
+
+    ''' <summary>
+    ''' The menu commands follow the user's rights (FenriLio's eSecurityRight): a command whose
+    ''' right the user lacks is not offered. Change Team is offered to an IS admin of a team edition.
+    ''' </summary>
+    Private Sub OfferMenuCommands()
+        Dim security As New SRBusinessLogic.SRBLUserSecurity
+        Dim offered = Function(right As FenriLio.Enums.eSecurityRight) If(security.HasSecurityRight(dsSecurityRights, right), Janus.Windows.UI.InheritableBoolean.True, Janus.Windows.UI.InheritableBoolean.False)
+        For Each command As Janus.Windows.UI.CommandBars.UICommand In New Janus.Windows.UI.CommandBars.UICommand() {cmdAdminOptions, cmdUserAccounts, cmdSecurity}
+            command.Visible = offered(FenriLio.Enums.eSecurityRight.eAccessAdministratorPage)
+        Next
+        cmdImportFromExcel.Visible = offered(FenriLio.Enums.eSecurityRight.eImportFromExcel)
+        cmdDuplicateContacts.Visible = offered(FenriLio.Enums.eSecurityRight.eViewDuplicateContactList)
+        cmdAssignLeads.Visible = offered(FenriLio.Enums.eSecurityRight.eAssignLeads)
+        cmdExportToExcel.Visible = offered(FenriLio.Enums.eSecurityRight.eExportToExcel)
+        cmdChangeTeam.Visible = If(TeamsFiltered() AndAlso (New SRBusinessLogic.SRBLTeams).IamISAdmin(CurrentUserID), Janus.Windows.UI.InheritableBoolean.True, Janus.Windows.UI.InheritableBoolean.False)
+    End Sub
+
+    Private Shared Function TeamsFiltered() As Boolean
+        Return FenriLio.Functions.DataFormat.GetBooleanFromString(AdminSettings.TeamSettings.EnableTeams) And FenriLio.Functions.DataFormat.GetBooleanFromString(AdminSettings.TeamSettings.FilterByTeams)
+    End Function
+
+    ''' <summary>
+    ''' The View menu lists the views the current folder's view defines, when the folder offers more
+    ''' than one; the folder's current view is checked.
+    ''' </summary>
+    Private Sub FillViewCommands()
+        cmdCurrentView.Commands.Clear()
+        mFolderViews.Clear()
+        Dim views() As FolderView = Nothing
+        If CurrentContentView IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.MultipleViews) = FolderFeatures.MultipleViews Then
+            views = CurrentContentView.GetDefinedViews()
+        End If
+        If views IsNot Nothing Then
+            For Each view As FolderView In views
+                Dim command As New Janus.Windows.UI.CommandBars.UICommand("cmdFolderView" & mFolderViews.Count, If(view.ViewName <> "", view.ViewName, view.LayoutName))
+                command.IsChecked = view.LayoutName = mCurrentFolder.CurrentView.LayoutName
+                mFolderViews.Add(command.Key, view)
+                cmdCurrentView.Commands.Add(command)
+            Next
+        End If
+        cmdCurrentView.IsEnabled = mFolderViews.Count > 0
+    End Sub
+
+    ''' <summary>
+    ''' The folder shows the chosen view from now on (it is saved with the layout) and its view
+    ''' control refreshes to it.
+    ''' </summary>
+    Private Sub ShowFolderView(ByVal view As FolderView)
+        mCurrentFolder.CurrentView.ViewName = view.ViewName
+        mCurrentFolder.CurrentView.LayoutName = view.LayoutName
+        CurrentContentView.RefreshViewPaneMode(view.LayoutName)
+        FillViewCommands()
+    End Sub
+
+    ''' <summary>
+    ''' The team a template command opens its templates for, as the admin window works it out: an IS
+    ''' admin chooses one (Nothing when none is chosen), a team admin works with his own teams, and
+    ''' without team filtering there is none.
+    ''' </summary>
+    Friend Function TemplateTeam(ByVal templates As String) As String
+        If Not TeamsFiltered() Then Return ""
+        If Not IAmISAdmin Then Return MyTeams
+        Dim teams As DataTable = GetDataTable("SELECT teamuc as hidden1, teamdescription as Team FROM tblTeams WHERE TeamUC > 1 ORDER BY TeamDescription", False)
+        Dim chosen As DataTable = GetDataTable("SELECT teamuc as hidden1, teamdescription as Team FROM tblTeams WHERE TeamUC = -1 ORDER BY TeamDescription", False)
+        frmChoose.OpenChooseFormWithSearch(teams, chosen, "hidden1", 1, "Choose the team that the template will belong to.", False, False, "", "", False, False, False, "", False, "You must set up teams before entering " & templates & " templates.")
+        If chosen.Rows.Count = 0 Then Return Nothing
+        Dim team As String = chosen.Rows(0).Item("Hidden1") & ""
+        If Not (New SRBusinessLogic.SRBLTeams).SaveTempTeamUC(CurrentUserID, CInt(team)) Then Return Nothing
+        Return team
+    End Function
+
+    Private Sub OpenReport(ByVal mode As ZallaLix.clsReportCriteria.eReportMode)
+        frmReportWizard.OpenForIndividualReport(New ZallaLix.clsReportCriteria With {.reportMode = mode}, False)
+    End Sub
+
+    Private Sub commandManager_CommandClick(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles commandManager.CommandClick
+        Dim view As ContentViewControl = CurrentContentView
+        Dim team As String
+        Try
+            Select Case e.Command.Key
+                Case cmdPrintPreview.Key
+                    If TypeOf view Is CalculatorView Then
+                        view.PrintCalculator()
+                    ElseIf view IsNot Nothing AndAlso view.Printable Then
+                        view.PrintPreview(Me, mCurrentFolder.FolderEntity)
+                    End If
+                Case cmdPrint.Key
+                    If TypeOf view Is CalculatorView Then
+                        view.PrintCalculator()
+                    ElseIf view IsNot Nothing AndAlso view.Printable Then
+                        Using dialog As New PrintDialog With {.Document = view.GetPrintDoc()}
+                            If dialog.ShowDialog(Me) = DialogResult.OK Then dialog.Document.Print()
+                        End Using
+                    End If
+                Case cmdExportToExcel.Key
+                    If view IsNot Nothing Then view.ExportViewToExcel()
+                Case cmdChangePassword.Key
+                    Dim changePass As New frmChangePassword
+                    changePass.ShowDialog()
+                Case cmdExit.Key
+                    Me.Close()
+
+                Case cmdShowFields.Key
+                    If TypeOf view Is GridEXView Then
+                        Dim fields As New frmShowFields
+                        fields.ShowDialog(CType(view, GridEXView).GridEX, Me)
+                    End If
+                Case cmdShowUnapproved.Key
+                    showUnapproved = Not showUnapproved
+                    cmdShowUnapproved.IsChecked = showUnapproved
+                    If mCurrentFolder IsNot Nothing Then mCurrentFolder.Load()
+
+                Case cmdFindBuyers.Key
+                    CPReverseSearchForm.OpenForm(FenriLio.Enums.eABookProfileTypes.eBuyer)
+                Case cmdFindInvestors.Key
+                    CPReverseSearchForm.OpenForm(FenriLio.Enums.eABookProfileTypes.eInvestor)
+                Case cmdFindLenders.Key
+                    CPReverseSearchForm.OpenForm(FenriLio.Enums.eABookProfileTypes.eLender)
+                Case cmdFindTenants.Key
+                    CPReverseSearchForm.OpenForm(FenriLio.Enums.eABookProfileTypes.eTenant)
+                Case cmdFindTransactions.Key
+                    PropertyDealSearchForm.OpenForm()
+                Case cmdProfileWizard.Key
+                    frmProfileWizard.OpenForm()
+                Case cmdDuplicateContacts.Key
+                    Dim duplicates As New DuplicateContactList
+                    duplicates.OpenForm()
+                Case cmdImportFromExcel.Key
+                    ExcelImportForm.OpenForm()
+                Case cmdAssignLeads.Key
+                    LeadAssignmentForm.OpenForm()
+                Case cmdMyLeads.Key
+                    DisplayDialogForm(New LeadsForm)
+                Case cmdEmailDocProcess.Key
+                    EmailDocProcess.OpenForm()
+                Case cmdOutlookContacts.Key
+                    OutlookContactsForm.OpenForm()
+                Case cmdImportAppointments.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eImporting)
+                Case cmdExportAppointments.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eExporting)
+                Case cmdSyncAppointments.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eSynching)
+                Case cmdImportToDos.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eImportTodo)
+                Case cmdExportToDos.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eExportTodo)
+                Case cmdSyncToDos.Key
+                    OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eSyncTodo)
+                Case cmdContactReport.Key
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eContact)
+                Case cmdPropertyReport.Key
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eProperty)
+                Case cmdTransactionReport.Key
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eDeal)
+
+                Case cmdAdminOptions.Key
+                    frmAdmin.OpenForm()
+                Case cmdUserAccounts.Key
+                    UserAccountsForm.OpenForm()
+                Case cmdSecurity.Key
+                    SetMouseCursorHourGlass()
+                    SecurityRightsForm.OpenForSecurityLevel()
+                Case cmdCompanyDocs.Key
+                    DocumentCompanyMainForm.OpenForm()
+                Case cmdDocumentTemplates.Key
+                    team = TemplateTeam("document")
+                    If team IsNot Nothing Then DocumentTemplatesSetupForm.OpenForm(team)
+                Case cmdEmailTemplates.Key
+                    team = TemplateTeam("email")
+                    If team IsNot Nothing Then frmEmailTemplate.OpenForm(team)
+                Case cmdActionPlanTemplates.Key
+                    team = TemplateTeam("action plan")
+                    If team IsNot Nothing Then frmAdminActionTypes.OpenForm(team)
+                Case cmdChangeTeam.Key
+                    Dim teams As New ISAdminForm
+                    teams.OpenForm()
+
+                Case cmdSRHelp.Key
+                    System.Windows.Forms.Help.ShowHelp(Me, FenriLio.PublicVariables.locations.Help & "\TalneVio Pro Help.chm")
+                Case cmdAbout.Key
+                    Dim frm As New frmAbout
+                    frm.ShowDialog(Me)
+                Case cmdUpgrades.Key
+                    Dim frm As New frmAddUsers
+                    frm.OpenFormForUpgrades()
+
+                Case Else
+                    If mFolderViews.ContainsKey(e.Command.Key) Then ShowFolderView(mFolderViews(e.Command.Key))
+            End Select
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The session check: a session ended by another login of the same user (its row is gone) ends
+    ''' this program.
+    ''' </summary>
+    Private Sub sessionTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles sessionTimer.Tick
+        If DontDoTimerChecks Then Return
+        Try
+            If (New SRBusinessLogic.SRBLUserSecurity).CheckSession(sessionID) = "" Then
+                sessionTimer.Stop()
+                Dim terminate As New frmTerminateSession
+                terminate.OpenForm("terminate session")
+                Application.Exit()
+                EndProgram()
+            End If
+        Catch ex As Exception
+            HandleError(ex, "", False, False)
+        End Try
     End Sub
 #End Region
 

@@ -460,6 +460,7 @@ Public Class TalneVioApp
             End If
 
             ab.CheckReminders()
+            MainForm.sessionTimer.Start()
             Application.Run(MainForm)
 
         Catch ex As Exception

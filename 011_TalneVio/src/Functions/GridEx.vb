@@ -504,7 +504,7 @@ Public Class GridEx
     ''' value (for a list column the key behind the text). "" when there is no record row or no
     ''' value.
     ''' </summary>
-    Public Shared Function GetSelectedCellValue(ByVal gex As Janus.Windows.GridEX.GridEX, ByVal columnkey As String, Optional ByVal fromSelection As Boolean = True, Optional ByVal displayText As Boolean = True) As String
+    Public Shared Function GetSelectedCellValue(ByVal gex As Janus.Windows.GridEX.GridEX, ByVal columnkey As Object, Optional ByVal fromSelection As Boolean = True, Optional ByVal displayText As Boolean = True) As String
         Dim row As Janus.Windows.GridEX.GridEXRow = GetSelectedRow(gex, fromSelection)
         If row Is Nothing OrElse row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then Return ""
         If displayText Then

@@ -21,6 +21,7 @@ namespace Janus.Windows.UI.CommandBars
         private CommandStyle commandStyle;
         private string toolTipText = "";
         private readonly List<ToolStripItem> items = new List<ToolStripItem>();
+        private readonly Dictionary<ToolStripItem, object> roots = new Dictionary<ToolStripItem, object>();
 
         public UICommand(string key) : this(key, "")
         {
@@ -31,6 +32,7 @@ namespace Janus.Windows.UI.CommandBars
             Key = key;
             this.text = text ?? "";
             Commands = new UICommandCollection(this);
+            Commands.ListChanged += (sender, e) => RebuildDropDowns();
         }
 
         public event CommandEventHandler Click;
@@ -185,6 +187,7 @@ namespace Janus.Windows.UI.CommandBars
                 item.Click += (sender, e) => OnItemClick(root, (ToolStripItem)sender);
             }
             items.Add(item);
+            roots[item] = root;
             Manager?.Shown.Add(this);
             Refresh(item);
             return item;
@@ -213,6 +216,27 @@ namespace Janus.Windows.UI.CommandBars
                 : item.Image != null ? ToolStripItemDisplayStyle.ImageAndText : ToolStripItemDisplayStyle.Text;
             if (item is ToolStripButton button) button.Checked = IsChecked;
             if (item is ToolStripMenuItem menuItem) menuItem.Checked = IsChecked;
+        }
+
+        // Sub-commands added or cleared while the command is on show appear in its drop-downs and in
+        // those of its copies.
+        private void RebuildDropDowns()
+        {
+            UICommandManager manager = Manager;
+            List<UICommand> shown = manager == null ? new List<UICommand> { this } : new List<UICommand>(manager.Shown);
+            if (!shown.Contains(this)) shown.Add(this);
+            foreach (UICommand command in shown)
+            {
+                if (command != this && (command.Key != Key || command.Commands.Count > 0)) continue;
+                command.items.RemoveAll(item => item.IsDisposed);
+                foreach (ToolStripItem item in command.items)
+                {
+                    if (!(item is ToolStripDropDownItem dropDown)) continue;
+                    dropDown.DropDownItems.Clear();
+                    foreach (UICommand sub in Commands)
+                        dropDown.DropDownItems.Add(sub.CreateItem(command.roots[item], true, 1));
+                }
+            }
         }
 
         internal void RefreshItems()
@@ -269,6 +293,12 @@ namespace Janus.Windows.UI.CommandBars
             list.Add(command);
             ListChanged?.Invoke(this, EventArgs.Empty);
             return command;
+        }
+
+        public void Clear()
+        {
+            list.Clear();
+            ListChanged?.Invoke(this, EventArgs.Empty);
         }
 
         public void AddRange(UICommand[] commands)
