@@ -7,8 +7,9 @@ namespace Package.SimpleDBInstDemo
 	{
 		/// <summary>
 		/// Shows Run Package, then installs. /quiet installs without windows and reports on the
-		/// console; /server:, /port:, /user: (SQL Server authentication), /password: and /database:
-		/// fill in the dialog or the quiet run.
+		/// console; /server:, /port:, /user: or /username: (SQL Server authentication), /password:
+		/// and /database: fill in the dialog or the quiet run; /makedatabase makes the database (as
+		/// SRNetworkSetup asks for it).
 		/// </summary>
 		[STAThread]
 		static int Main(string[] args)
@@ -24,9 +25,11 @@ namespace Package.SimpleDBInstDemo
 				{
 					case "server": packageExecutor.ServerName = value; break;
 					case "port": port = value; break;
-					case "user": packageExecutor.UserName = value; packageExecutor.IntegratedSecurity = false; break;
+					case "user":
+					case "username": packageExecutor.UserName = value; packageExecutor.IntegratedSecurity = false; break;
 					case "password": packageExecutor.Password = value; break;
 					case "database": packageExecutor.DatabaseName = value; break;
+					case "makedatabase": packageExecutor.MakeDatabase = true; break;
 					case "quiet": quiet = true; break;
 				}
 			}

@@ -131,12 +131,12 @@ Public Class SRNetworkSetupApp
                             m_xmldoc.Load(configfilepath)
                             blnSetupCompleted = True
                             Exit While
-                        Catch exc As System.IO.IOException
-                            MsgBox("We were unable to locate the Larkfield Desk configuration file. Please select the correct Larkfield Desk directory.")
                         Catch exc As System.IO.DirectoryNotFoundException
                             MsgBox("The directory you provided does not have a bin directory within it. Please select the correct Larkfield Desk directory.")
                         Catch exc As System.IO.FileNotFoundException
                             MsgBox("The directory you provided does not have a SRConfig.xml file within it. Please select the correct Larkfield Desk directory that contains the SRConfig.xml file.")
+                        Catch exc As System.IO.IOException
+                            MsgBox("We were unable to locate the Larkfield Desk configuration file. Please select the correct Larkfield Desk directory.")
                         End Try
                     End If
                 End While
@@ -159,9 +159,9 @@ Public Class SRNetworkSetupApp
                 ' just write the config files and reg key
                 Dim blnSetupCompleted As Boolean
                 Dim blnDidNotSelectLocation As Boolean = False
-                ' Unlike client mode, any I/O failure while loading the file, including a missing
-                ' file, stops asking and falls through to writing a new config in the chosen
-                ' folder.
+                ' Unlike client mode, a missing file or any other I/O failure while loading it
+                ' stops asking and falls through to writing a new config in the chosen folder; a
+                ' folder that does not exist is said so and asked again.
                 While blnSetupCompleted = False And blnDidNotSelectLocation = False
                     Dim oFolderBrowser As BrowseFolder
                     oFolderBrowser = New BrowseFolder
@@ -186,13 +186,13 @@ Public Class SRNetworkSetupApp
                             m_xmldoc.Load(configfilepath)
                             blnSetupCompleted = True
                             Exit While
-                        Catch exc As System.IO.IOException
-                            blnDidNotSelectLocation = True
                         Catch exc As System.IO.DirectoryNotFoundException
                             MsgBox("The directory you provided was not found. Please select the correct Larkfield Desk directory.")
                         Catch exc As System.IO.FileNotFoundException
                             blnDidNotSelectLocation = True
                             Exit While
+                        Catch exc As System.IO.IOException
+                            blnDidNotSelectLocation = True
                         End Try
                     End If
                 End While
