@@ -9,10 +9,12 @@ export MONO_IOMAP=all
 dotnet build TalneVio.slnx -nologo -clp:ErrorsOnly -v:q || { echo "0 passed, 1 failed"; exit 1; }
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+# The runner's folder is the one the programs under test take as their own (Application.StartupPath); it runs from a
+# copy in .testrun, so that what they put beside themselves stays in this tree.
+mkdir -p .testrun/runner && cp "$(dirname "$runner")"/xunit.* .testrun/runner/ && runner=.testrun/runner/xunit.console.exe
 # the test projects that the solution holds
 mapfile -t dlls < <(grep -o 'Path="[^"]*/tests/[^"/]*\.Tests\.[a-z]*proj"' TalneVio.slnx |
   sed -E 's|Path="(.*)/([^/]*)\.[a-z]*proj"|\1/bin/Debug/net48/\2.dll|')
-mkdir -p .testrun
 pids=()
 if [ -z "${DISPLAY:-}" ]; then
   exec 3< <(Xvfb -displayfd 1 -screen 0 1280x1024x24 2>/dev/null) ; pids+=($!)
