@@ -614,26 +614,7 @@ Partial Public Class ContactForm
     End Sub
 
     Private Sub DeleteContact()
-        ' Neither the signed-in user's own contact nor any contact linked to a user can be
-        ' deleted.
-        If CInt(Functions.User.GetCurrentUserUniqueCode(FenriLio.PublicVariables.CurrentUserID)) = UniqueCode Then
-            MsgBoxes.StandardInformation("This contact is the current user and cannot be deleted")
-            Return
-        ElseIf objContact.IsContactUser(mContact.UniqueCode) Then
-            MsgBoxes.StandardInformation("This contact is a user and cannot be deleted")
-            Return
-        End If
-
-        Dim result As MsgBoxResult
-        ' For a main contact, anything but Yes exits here. Otherwise the answer is checked below.
-        If objContact.IsContactMainContact(mContact.UniqueCode) Then
-            result = MsgBoxes.StandardQuestion("This contact is the main contact on a property.  Would you like to delete anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
-            If result <> MsgBoxResult.Yes Then Exit Sub
-        Else
-            result = MsgBoxes.StandardQuestion("Are you sure you want to delete " & mContact.FileAs & "? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
-        End If
-
-        If result = MsgBoxResult.Yes Then
+        If ConfirmDeleteContact(mContact.UniqueCode, mContact.FileAs) Then
             objContact = New SRBusinessLogic.SRBLAddressBook
             Dim objProperty As SRBusinessLogic.SRBLProperty
             If objContact.DeleteContact(mContact.UniqueCode, FenriLio.PublicVariables.CurrentUserID) Then
@@ -666,6 +647,34 @@ Partial Public Class ContactForm
             objProperty = Nothing
         End If
     End Sub
+
+    ''' <summary>
+    ''' Whether the user confirms deleting a contact that may be deleted (the contact window's Delete
+    ''' and the contacts list's).
+    ''' </summary>
+    Friend Shared Function ConfirmDeleteContact(ByVal UniqueCode As Integer, ByVal FileAs As String) As Boolean
+        Dim objContact As New SRBusinessLogic.SRBLAddressBook
+        ' Neither the signed-in user's own contact nor any contact linked to a user can be
+        ' deleted.
+        If CInt(Functions.User.GetCurrentUserUniqueCode(FenriLio.PublicVariables.CurrentUserID)) = UniqueCode Then
+            MsgBoxes.StandardInformation("This contact is the current user and cannot be deleted")
+            Return False
+        ElseIf objContact.IsContactUser(UniqueCode) Then
+            MsgBoxes.StandardInformation("This contact is a user and cannot be deleted")
+            Return False
+        End If
+
+        Dim result As MsgBoxResult
+        ' For a main contact, anything but Yes exits here. Otherwise the answer is checked below.
+        If objContact.IsContactMainContact(UniqueCode) Then
+            result = MsgBoxes.StandardQuestion("This contact is the main contact on a property.  Would you like to delete anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
+            If result <> MsgBoxResult.Yes Then Return False
+        Else
+            result = MsgBoxes.StandardQuestion("Are you sure you want to delete " & FileAs & "? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
+        End If
+
+        Return result = MsgBoxResult.Yes
+    End Function
 
     Private Sub DeleteContactProfile()
         Me.ContactProfileCollectionControl.DeleteCurrentProfile()

@@ -50,6 +50,44 @@ Public Class ContactsGridEXView
 
 
     ''' <summary>
+    ''' A contact row may be deleted by a user holding the delete right (above the Basic level), as
+    ''' the contact window shows its Delete.
+    ''' </summary>
+    Public Overrides ReadOnly Property CanDelete() As Boolean
+        Get
+            If Not IsRecord Then Return False
+            Return clsSYSATRAGlobal.SoftwareLevel <= FenriLio.Enums.eSoftwareLevel.eBasic OrElse _
+                (New SRBusinessLogic.SRBLUserSecurity).HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eDeleteContacts)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Opens the selected contact in its window.
+    ''' </summary>
+    Public Overrides Sub Edit()
+        Dim uc As Long = CLng(Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "ABookUniqueCode", True, True)))
+        If uc <> 0 Then ContactForm.ShowContactForm(uc)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected contact as its window's Delete does, and lists the folder again.
+    ''' </summary>
+    Public Overrides Function Delete() As Boolean
+        Dim uc As Integer = CInt(Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "ABookUniqueCode", True, True)))
+        If uc = 0 OrElse Not ContactForm.ConfirmDeleteContact(uc, TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "ABookFileAs", True, True)) Then Return False
+        If Not (New SRBusinessLogic.SRBLAddressBook).DeleteContact(uc, FenriLio.PublicVariables.CurrentUserID) Then
+            MsgBoxes.StandardError("Error deleting contact!", "Could not delete")
+            Return False
+        End If
+        TalneVioApp.MainForm.CurrentFolder.Load()
+        Return True
+    End Function
+
+    Private Sub GridEX_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX.DoubleClick
+        If CanEdit Then Edit()
+    End Sub
+
+    ''' <summary>
     ''' Folder view changed 
     ''' </summary>
     ''' <remarks>Use only in Outlook Folder View Control Mode</remarks>      

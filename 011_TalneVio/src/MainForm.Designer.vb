@@ -91,6 +91,9 @@ Partial Class MainForm
     Friend WithEvents txtSearch1 As SRCustomControls.SRTextBox
     Friend WithEvents txtSearch2 As SRCustomControls.SRTextBox
     Friend WithEvents txtSearch3 As SRCustomControls.SRTextBox
+    Friend WithEvents txtSearch4 As SRCustomControls.SRTextBox
+    Friend WithEvents txtSearch5 As SRCustomControls.SRTextBox
+    Friend WithEvents txtSearch6 As SRCustomControls.SRTextBox
     Friend WithEvents pnlReadingPane As System.Windows.Forms.Panel
     Friend WithEvents splReadingPane As System.Windows.Forms.Splitter
     Friend WithEvents StatusBar1 As System.Windows.Forms.StatusStrip
@@ -171,6 +174,9 @@ Partial Class MainForm
         Me.txtSearch1 = New SRCustomControls.SRTextBox
         Me.txtSearch2 = New SRCustomControls.SRTextBox
         Me.txtSearch3 = New SRCustomControls.SRTextBox
+        Me.txtSearch4 = New SRCustomControls.SRTextBox
+        Me.txtSearch5 = New SRCustomControls.SRTextBox
+        Me.txtSearch6 = New SRCustomControls.SRTextBox
         Me.pnlReadingPane = New System.Windows.Forms.Panel
         Me.splReadingPane = New System.Windows.Forms.Splitter
         Me.StatusBar1 = New System.Windows.Forms.StatusStrip
@@ -251,6 +257,9 @@ Partial Class MainForm
         '
         'pnlSearch
         '
+        Me.pnlSearch.Controls.Add(Me.txtSearch6)
+        Me.pnlSearch.Controls.Add(Me.txtSearch5)
+        Me.pnlSearch.Controls.Add(Me.txtSearch4)
         Me.pnlSearch.Controls.Add(Me.txtSearch3)
         Me.pnlSearch.Controls.Add(Me.txtSearch2)
         Me.pnlSearch.Controls.Add(Me.txtSearch1)
@@ -263,22 +272,43 @@ Partial Class MainForm
         '
         Me.txtSearch1.Location = New System.Drawing.Point(4, 4)
         Me.txtSearch1.Name = "txtSearch1"
-        Me.txtSearch1.Size = New System.Drawing.Size(150, 20)
+        Me.txtSearch1.Size = New System.Drawing.Size(100, 20)
         Me.txtSearch1.TabIndex = 0
         '
         'txtSearch2
         '
-        Me.txtSearch2.Location = New System.Drawing.Point(160, 4)
+        Me.txtSearch2.Location = New System.Drawing.Point(108, 4)
         Me.txtSearch2.Name = "txtSearch2"
-        Me.txtSearch2.Size = New System.Drawing.Size(150, 20)
+        Me.txtSearch2.Size = New System.Drawing.Size(100, 20)
         Me.txtSearch2.TabIndex = 1
         '
         'txtSearch3
         '
-        Me.txtSearch3.Location = New System.Drawing.Point(316, 4)
+        Me.txtSearch3.Location = New System.Drawing.Point(212, 4)
         Me.txtSearch3.Name = "txtSearch3"
-        Me.txtSearch3.Size = New System.Drawing.Size(150, 20)
+        Me.txtSearch3.Size = New System.Drawing.Size(100, 20)
         Me.txtSearch3.TabIndex = 2
+        '
+        'txtSearch4
+        '
+        Me.txtSearch4.Location = New System.Drawing.Point(316, 4)
+        Me.txtSearch4.Name = "txtSearch4"
+        Me.txtSearch4.Size = New System.Drawing.Size(100, 20)
+        Me.txtSearch4.TabIndex = 3
+        '
+        'txtSearch5
+        '
+        Me.txtSearch5.Location = New System.Drawing.Point(420, 4)
+        Me.txtSearch5.Name = "txtSearch5"
+        Me.txtSearch5.Size = New System.Drawing.Size(100, 20)
+        Me.txtSearch5.TabIndex = 4
+        '
+        'txtSearch6
+        '
+        Me.txtSearch6.Location = New System.Drawing.Point(524, 4)
+        Me.txtSearch6.Name = "txtSearch6"
+        Me.txtSearch6.Size = New System.Drawing.Size(100, 20)
+        Me.txtSearch6.TabIndex = 5
         '
         'pnlReadingPane
         '

@@ -120,16 +120,39 @@ Public Class MainForm
         End If
         pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch
         FillViewCommands()
+        ShowSearchBoxes(view)
         BindReadingPane()
         OnCurrentItemChanged()
     End Sub
 
     ''' <summary>
-    ''' Enter in a quick search box runs the current view's search on the three boxes.
+    ''' The grid column each quick search box searches in a view, as the views' Search reads it from
+    ''' the box's Tag; a view shows as many boxes as it names. The contacts' fourth box searches every
+    ''' phone column (PhoneLabelNames), the documents' boxes load the list by property, contact and
+    ''' description.
     ''' </summary>
-    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSearch1.KeyDown, txtSearch2.KeyDown, txtSearch3.KeyDown
+    Private Shared ReadOnly SearchColumns As New Dictionary(Of Type, String()) From {
+        {GetType(ContactsGridEXView), {"ABookFirstName", "ABookLastName", "ABookCompanyName", ""}},
+        {GetType(PropertiesGridEXView), {"PropertyFileAsName", "PropertyUC", "PropertyStreetName", "PropertyDescription", "PropertyCity", "PropertyZip"}},
+        {GetType(TransactionsGridEXView), {"DealName", "PropertyName", "MainContact", "FileNumber", "PropertyCity", "PropertyZip"}},
+        {GetType(DocumentsGridEXView), {"", "", ""}}}
+
+    Private Sub ShowSearchBoxes(ByVal view As ContentViewControl)
+        Dim columns() As String = Nothing
+        If view IsNot Nothing Then SearchColumns.TryGetValue(view.GetType(), columns)
+        Dim boxes() As SRCustomControls.SRTextBox = {txtSearch1, txtSearch2, txtSearch3, txtSearch4, txtSearch5, txtSearch6}
+        For i As Integer = 0 To boxes.Length - 1
+            boxes(i).Visible = columns IsNot Nothing AndAlso i < columns.Length
+            boxes(i).Tag = If(boxes(i).Visible, columns(i), Nothing)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Enter in a quick search box runs the current view's search on the six boxes.
+    ''' </summary>
+    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSearch1.KeyDown, txtSearch2.KeyDown, txtSearch3.KeyDown, txtSearch4.KeyDown, txtSearch5.KeyDown, txtSearch6.KeyDown
         If e.KeyCode = Keys.Enter AndAlso CurrentContentView IsNot Nothing Then
-            CurrentContentView.Search(txtSearch1, txtSearch2, txtSearch3, Nothing, Nothing, Nothing, "")
+            CurrentContentView.Search(txtSearch1, txtSearch2, txtSearch3, txtSearch4, txtSearch5, txtSearch6, "")
         End If
     End Sub
 

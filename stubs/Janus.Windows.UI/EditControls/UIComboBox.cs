@@ -2,8 +2,8 @@
 // Windows Forms ComboBox whose items carry a Value and a Text. Items are added as UIComboBoxItems
 // or come from a DataSource through ValueMember and DisplayMember (the item's DataRow is then the
 // bound row). SelectedValue selects the item whose Value equals the one given, converted to the
-// item value's type where they differ. ReadOnly refuses keys and the drop-down. Visual settings
-// are plain properties.
+// item value's type where they differ. A text set in code that no item holds is kept and shown, also
+// in a drop-down list. ReadOnly refuses keys and the drop-down. Visual settings are plain properties.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -29,7 +29,38 @@ namespace Janus.Windows.EditControls
         public ComboStyle ComboStyle
         {
             get { return DropDownStyle == ComboBoxStyle.DropDownList ? ComboStyle.DropDownList : ComboStyle.Combo; }
-            set { DropDownStyle = value == ComboStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown; }
+            set
+            {
+                DropDownStyle = value == ComboStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown;
+                DrawMode = value == ComboStyle.DropDownList ? DrawMode.OwnerDrawFixed : DrawMode.Normal;
+            }
+        }
+
+        // A text set in code that no item holds is kept and shown while no item is selected, as the Janus
+        // combo keeps it, also in a drop-down list (where the Windows Forms combo drops it); a drop-down
+        // list draws its items and that text itself.
+        private string keptText;
+
+        public override string Text
+        {
+            get { return keptText != null && SelectedIndex < 0 ? keptText : base.Text; }
+            set
+            {
+                string before = Text, baseBefore = base.Text;
+                base.Text = value;
+                keptText = DropDownStyle == ComboBoxStyle.DropDownList && SelectedIndex < 0 && !string.IsNullOrEmpty(value) ? value : null;
+                Invalidate();
+                if (base.Text == baseBefore && Text != before) OnTextChanged(EventArgs.Empty);
+            }
+        }
+
+        protected override void OnDrawItem(DrawItemEventArgs e)
+        {
+            e.DrawBackground();
+            string text = e.Index >= 0 ? GetItemText(base.Items[e.Index]) : Text;
+            TextRenderer.DrawText(e.Graphics, text, e.Font, e.Bounds, e.ForeColor, TextFormatFlags.Left | TextFormatFlags.VerticalCenter);
+            e.DrawFocusRectangle();
+            base.OnDrawItem(e);
         }
 
         public bool ReadOnly { get; set; }
@@ -115,6 +146,7 @@ namespace Janus.Windows.EditControls
         protected override void OnSelectedIndexChanged(EventArgs e)
         {
             if (binding) return;
+            if (SelectedIndex >= 0) keptText = null;
             base.OnSelectedIndexChanged(e);
             SelectedItemChanged?.Invoke(this, e);
         }
