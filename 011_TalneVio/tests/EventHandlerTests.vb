@@ -13,7 +13,7 @@ Public Class EventHandlerTests
         Return owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing)
     End Function
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
         GetType(Control).GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
     End Sub
 

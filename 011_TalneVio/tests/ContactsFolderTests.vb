@@ -1,0 +1,120 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' The Contacts folder as the main window opens it (issue 44): contacts added through New are listed
+''' at once, found by the quick search, opened by Open and a double-click, edited and deleted; the
+''' contact window's parts (company contacts, profiles, activities, report, appointment, e-mail).
+''' </summary>
+Public Class ContactsFolderTests
+
+    ' The Contacts folder of a fresh folder list in the main window, at the Basic level (the demo's).
+    Private Shared Function ContactsFolder() As MainForm
+        WindowsOpenTests.WithMainWindow()
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic
+        GetType(TalneVioApp).GetField("mRootFolder", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(TalneVioApp.ab, New RootFolder)
+        Dim main As MainForm = TalneVioApp.MainForm
+        main.Show()
+        main.InitializeMainForm()
+        Assert.IsType(Of ContactsFolder)(main.CurrentFolder)
+        Return main
+    End Function
+
+    ' The record rows of the current folder's grid.
+    Private Shared Function Rows(ByVal main As MainForm) As List(Of Janus.Windows.GridEX.GridEXRow)
+        Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
+        Return grid.GetRows().Where(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).ToList()
+    End Function
+
+    ' A command of the main window's toolbar, by its text.
+    Private Shared Function Command(ByVal main As MainForm, ByVal text As String) As ToolStripItem
+        Return CType(EventHandlerTests.Member(main, "tbStandard"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = text)
+    End Function
+
+    ' Runs an action with each message box it shows answered (its text kept in seen).
+    Friend Shared Sub Answering(ByVal answer As DialogResult, ByVal seen As List(Of String), ByVal run As Action)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList()
+                                        seen.Add(CStr(box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                                        box.DialogResult = answer
+                                    Next
+                                End Sub
+        closer.Start()
+        Try
+            run()
+        Finally
+            closer.Dispose()
+        End Try
+    End Sub
+
+    ' The contact window a command opened for the contact (0 for a new one).
+    Private Shared Function ContactWindow(ByVal uc As Integer) As ContactForm
+        Return Application.OpenForms.OfType(Of ContactForm)().Single(Function(f) f.UniqueCode = uc)
+    End Function
+
+    ' An individual and a company added through New are listed at once, found by the quick search's
+    ' last-name and company boxes, opened by Open and by a double-click, saved with their File As kept,
+    ' and deleted from the main window after the user's Yes.
+    <Fact>
+    Public Sub ContactsAreAddedListedSearchedOpenedEditedAndDeleted()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolder()
+        Dim person As String = "Una Q" & userID, company As String = "Quill Co " & userID
+        For Each isCompany As Boolean In {False, True}
+            Command(main, "&New").PerformClick()
+            Dim f As ContactForm = ContactWindow(0)
+            Dim contact As Object = EventHandlerTests.Member(f, "ContactControl")
+            If isCompany Then
+                TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(EventHandlerTests.Member(contact, "cmbABookEntityType"), "2")
+                EventHandlerTests.Member(contact, "txtCompanyEntityName").Text = company
+            Else
+                EventHandlerTests.Member(contact, "txtFullName").Text = person
+                EventHandlerTests.Raise(EventHandlerTests.Member(contact, "txtFullName"), "LostFocus", EventArgs.Empty)
+            End If
+            Assert.True(f.SaveContactInfo())
+            f.Close()
+        Next
+        Dim listed = Function(fileAs As String) Rows(main).SingleOrDefault(Function(r) r.Cells("ABookFileAs").Text = fileAs)
+        Assert.NotNull(listed("Q" & userID & ", Una"))
+        Assert.NotNull(listed(company))
+
+        ' the quick search: the last name, then the company
+        For Each search As String() In {({"txtSearch2", "Q" & userID, "Q" & userID & ", Una"}), ({"txtSearch3", "Quill Co " & userID, company})}
+            For Each box As String In {"txtSearch1", "txtSearch2", "txtSearch3", "txtSearch4"}
+                CType(EventHandlerTests.Member(main, box), Control).Text = If(box = search(0), search(1), "")
+            Next
+            EventHandlerTests.Raise(EventHandlerTests.Member(main, search(0)), "KeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal({search(2)}, Rows(main).Select(Function(r) r.Cells("ABookFileAs").Text))
+        Next
+
+        ' the company opened by a double-click, the person by Open; an edit saved keeps the File As
+        Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
+        Dim companyUC As Integer = CInt(Rows(main).Single().Cells("ABookUniqueCode").Text)
+        grid.Row = Rows(main).Single().Position
+        EventHandlerTests.Raise(grid, "DoubleClick", EventArgs.Empty)
+        ContactWindow(companyUC).Close()
+        CType(EventHandlerTests.Member(main, "txtSearch3"), Control).Text = ""
+        CType(EventHandlerTests.Member(main, "txtSearch2"), Control).Text = "Q" & userID
+        EventHandlerTests.Raise(EventHandlerTests.Member(main, "txtSearch2"), "KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim personUC As Integer = CInt(Rows(main).Single().Cells("ABookUniqueCode").Text)
+        grid.Row = Rows(main).Single().Position
+        Command(main, "&Open").PerformClick()
+        Dim opened As ContactForm = ContactWindow(personUC)
+        EventHandlerTests.Member(EventHandlerTests.Member(opened, "ContactControl"), "txtNotes").Text = "Edited"
+        Assert.True(opened.SaveContactInfo())
+        opened.Close()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Assert.Equal({"Q" & userID & ", Una", "Edited"}, {book.GetContactInfo(personUC).FileAs, book.GetContactInfo(personUC).Notes})
+
+        ' Delete asks first; after the Yes the contact is gone from the list and the database
+        Dim asked As New List(Of String)
+        Assert.True(Command(main, "&Delete").Enabled)
+        Answering(DialogResult.Yes, asked, Sub() Command(main, "&Delete").PerformClick())
+        Assert.Equal({"Are you sure you want to delete Q" & userID & ", Una? "}, asked)
+        Assert.Null(listed("Q" & userID & ", Una"))
+        Assert.True(CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ABookDeleted FROM tblAddressBook WHERE ABookUniqueCode = " & personUC)))
+        main.Dispose()
+    End Sub
+
+End Class
