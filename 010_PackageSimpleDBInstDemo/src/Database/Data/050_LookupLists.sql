@@ -66,9 +66,9 @@ INSERT INTO tblDealTypes (DealType, DealTypeDescription) VALUES (1, 'Financing')
 INSERT INTO tblDealTypes (DealType, DealTypeDescription) VALUES (2, 'Brokerage');
 INSERT INTO tblDealTypes (DealType, DealTypeDescription) VALUES (3, 'Leasing');
 GO
--- The expense and other income types a property's expense and income windows offer (a new property's expenses start
--- with one row of each expense type): the taxes and insurance the rent roll and the income and expense window name,
--- and the income type the program's database update adds (InsertRecordsInTables1010).
+-- The expense and other income types a property's expense and income windows offer: the taxes and insurance the rent
+-- roll and the income and expense window name, the management expense the calculators name, and the income type the
+-- program's database update adds (InsertRecordsInTables1010).
 INSERT INTO tblExpenseTypes (ExpenseTypeName) VALUES ('Real Estate Taxes');
 INSERT INTO tblExpenseTypes (ExpenseTypeName) VALUES ('Insurance');
 INSERT INTO tblExpenseTypes (ExpenseTypeName) VALUES ('Management');

@@ -77,3 +77,15 @@ INSERT INTO tblLoanTypes (LoanTypeUC, LoanTypeDescription) VALUES (2, 'Second Mo
 INSERT INTO tblLoanTypes (LoanTypeUC, LoanTypeDescription) VALUES (3, 'Third Mortgage');
 INSERT INTO tblAppointmentCategories (AppointmentCategoryUC, CategoryName, Description) VALUES (1, 'Vacation', 'Vacation');
 GO
+-- The custom features (FenriLio.Enums.eCustomFeatures: 1 divisions, 2 deal teams, 3 leads), off, which the program
+-- reads as the text 'False' (a feature with no row read as Nothing).
+INSERT INTO tblCustomFeatures (CustomFeatureUC, CustomFeatureName, CustomFeatureYesNo) VALUES (1, 'Divisions', 0);
+INSERT INTO tblCustomFeatures (CustomFeatureUC, CustomFeatureName, CustomFeatureYesNo) VALUES (2, 'Deal Teams', 0);
+INSERT INTO tblCustomFeatures (CustomFeatureUC, CustomFeatureName, CustomFeatureYesNo) VALUES (3, 'Leads', 0);
+-- The amortizations in months the deal's financing window lists, those the calculators offer (FullCalculatorView).
+INSERT INTO tblAmort (Amort) VALUES (12);
+INSERT INTO tblAmort (Amort) VALUES (60);
+INSERT INTO tblAmort (Amort) VALUES (120);
+INSERT INTO tblAmort (Amort) VALUES (240);
+INSERT INTO tblAmort (Amort) VALUES (300);
+GO
