@@ -3,6 +3,7 @@ namespace Janus.Windows.CalendarCombo
 	using System;
 	using System.Drawing;
 	using System.Windows.Forms;
+	using Janus.Windows.Common;
 
 	/// <summary>
 	/// Drop-down calendar.

@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
+using Janus.Windows.Common;
 
 namespace Janus.Windows.CalendarCombo
 {

@@ -49,6 +49,8 @@ namespace Janus.Windows.CalendarCombo.Tests
             Application.DoEvents();
             Calendar calendar = combo.DropDownCalendar;
             Assert.True(calendar.Visible);
+            // The popup fits the calendar, so all its columns and buttons show.
+            Assert.Equal(calendar.Size, calendar.Parent.Size);
 
             Point day = FindDay(calendar, new DateTime(2026, 3, 20));
             Mouse(calendar, "OnMouseDown", day.X, day.Y);

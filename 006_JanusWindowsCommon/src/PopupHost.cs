@@ -1,11 +1,17 @@
 using System.Drawing;
+using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
-namespace Janus.Windows.CalendarCombo
+// The drop-down calendars and month lists of the CalendarCombo and the TimeLine show themselves in it.
+[assembly: InternalsVisibleTo("Janus.Windows.CalendarCombo")]
+[assembly: InternalsVisibleTo("Janus.Windows.TimeLine")]
+
+namespace Janus.Windows.Common
 {
 	/// <summary>
-	/// The borderless topmost window a dropped calendar or month list is shown in. Showing it
-	/// leaves the focus where it was, and it closes only when told to.
+	/// The borderless topmost window a dropped calendar or month list is shown in (native
+	/// reparenting through user32 is not there under Mono). Showing it leaves the focus where it
+	/// was, and it closes only when told to.
 	/// </summary>
 	internal class PopupHost : ToolStripDropDown
 	{
@@ -21,6 +27,9 @@ namespace Janus.Windows.CalendarCombo
 		internal void Show(Control control, Rectangle bounds)
 		{
 			Items.Clear();
+			// The control keeps the font it had: taking the window's menu font would resize it
+			// after it is placed, and the host would centre it off its edges.
+			Font = control.Font;
 			ToolStripControlHost item = new ToolStripControlHost(control);
 			// A host item left behind must not dispose the control from the finalizer thread.
 			System.GC.SuppressFinalize(item);
