@@ -5,8 +5,8 @@ using System.Windows.Forms;
 using Janus.Windows.TimeLine;
 
 // A window with a TimeLine showing a few tasks of a small table, grouped by their team. Each item
-// is printed with its dates and the group row it was placed under. With a number of seconds as argument
-// the window closes by itself after them.
+// is printed with its dates and the group row it was placed under, and an item clicked is printed.
+// With a number of seconds as argument the window closes by itself after them.
 static class Program
 {
     [STAThread]
@@ -34,6 +34,14 @@ static class Program
         timeLine.Fields.Add(team);
         timeLine.Groups.Add(new TimeLineGroup(team));
         form.Controls.Add(timeLine);
+        // An item clicked (selected) is printed.
+        timeLine.SelectedItemsChanged += delegate
+        {
+            foreach (ITimeLineObject selected in timeLine.SelectedItems)
+                if (selected.Item != null)
+                    Console.WriteLine("Item clicked: {0}", selected.Item.Text);
+            Console.Out.Flush();
+        };
         // The members are mapped once the TimeLine is bound to the table.
         timeLine.DataSource = tasks;
         timeLine.StartTimeMember = "Start";

@@ -65,10 +65,10 @@ namespace Janus.Windows.TimeLine
 		private DateTime[] boldedDates = new DateTime[] {};
 		private DateTime[] annuallyBoldedDates = new DateTime[] {};
 		private DateTime currentDate = DateTime.MinValue;
-		private TimeLineFormatStyle selectedFormatStyle = new TimeLineFormatStyle();
-		private TimeLineFormatStyle trailingFormatStyle = new TimeLineFormatStyle();
-		private TimeLineFormatStyle daysFormatStyle = new TimeLineFormatStyle();
-		private TimeLineFormatStyle headerFormatStyle = new TimeLineFormatStyle();
+		private TimeLineFormatStyle selectedFormatStyle = new TimeLineFormatStyle(PredefinedStyle.Selected);
+		private TimeLineFormatStyle trailingFormatStyle = new TimeLineFormatStyle(PredefinedStyle.Trailing);
+		private TimeLineFormatStyle daysFormatStyle = new TimeLineFormatStyle(PredefinedStyle.Days);
+		private TimeLineFormatStyle headerFormatStyle = new TimeLineFormatStyle(PredefinedStyle.Header);
 		private TimeLineFormatStyle dayHeadersFormatStyle = new TimeLineFormatStyle();
 		private TimeLineFormatStyle monthBackgroundStyle = new TimeLineFormatStyle();
 		private DateRange displayRange = new DateRange(DateTime.MinValue, DateTime.MaxValue);
@@ -1805,8 +1805,11 @@ namespace Janus.Windows.TimeLine
 				for (int column = 0; column < columnCount; column++)
 				{
 					Point location = new Point(this.contentRect.Left + column * month.Width, this.contentRect.Top + row * month.Height);
-					this.dtps[row, column].SetShapeBounds(new Rectangle(location.X, location.Y, this.sampleMonth.CaptionTop.Width, this.headerHeight));
+					Rectangle header = new Rectangle(location.X, location.Y, this.sampleMonth.CaptionTop.Width, this.headerHeight);
+					this.dtps[row, column].SetShapeBounds(header);
 					this.dtps[row, column].SetBounds(this.dayWidth, this.dayHeight, this.sideWidth, location, this.borderSize);
+					// A shown month's bounds are its header, which it is drawn and hit under.
+					this.dtps[row, column].SetShapeBounds(header);
 				}
 			}
 		}
@@ -2144,8 +2147,9 @@ namespace Janus.Windows.TimeLine
 					cs = dtps[Row,Column];
 					cs.Month = day.Month;
 					cs.Year = day.Year;							
-					cs.SetMaxDate(maxDate);
-					cs.SetMinDate(minDate);
+					// The calendar keeps its lower limit in maxDate and its upper one in minDate.
+					cs.SetMinDate(maxDate);
+					cs.SetMaxDate(minDate);
 					
 					// Only the first block shows leading days of the previous month, and only the
 					// last block shows trailing days of the next month.

@@ -4,6 +4,7 @@ using System.Drawing.Design;
 using System.Windows.Forms;
 using System.Security;
 using System.Security.Permissions;
+using Janus.Windows.Common;
 
 namespace Janus.Windows.TimeLine
 {
@@ -12,7 +13,7 @@ namespace Janus.Windows.TimeLine
 	/// </summary>
 	internal class JNSAP : Calendar
 	{
-		IntPtr parenthWnd_ = IntPtr.Zero;		
+		PopupHost host;
 		JNSAC owner;
 		bool propagateMessage_;
 		System.Windows.Forms.Timer tmrLeftButtonUp_;
@@ -64,9 +65,6 @@ namespace Janus.Windows.TimeLine
 			ComputeSizes();
 			ComputeDroppedControlSize();
 
-			// Parent
-			parenthWnd_ = NativeMethods.SetParent(Handle, IntPtr.Zero);
-
 			// Layout
 			Point pt = new Point(rect.X - 1, rect.Top);
 			// The position is kept on the virtual screen; when the calendar would run past the
@@ -78,11 +76,15 @@ namespace Janus.Windows.TimeLine
 			if (pt.Y + Height > SystemInformation.VirtualScreen.Height)
 				pt.Y = rect.Y - Height;
 
-			Location = pt;
+			// The calendar is shown in a borderless topmost window of its own, so it is not clipped
+			// by the form (native reparenting through user32 is not there under Mono).
+			if (host == null)
+				host = new PopupHost();
+			Visible = true;
+			host.Show(this, new Rectangle(pt, Size));
 
 			// Activate
 			Utilities.SetCapture(this, true);
-			Visible = true;
 			this.Update();
 		}
 
@@ -110,17 +112,16 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// Restores the saved parent, releases capture and clears the saved handle; the owner is
-		/// not notified here.
+		/// Closes the popup window and releases capture; the owner is not notified here.
 		/// </summary>
 		internal void HideDropDown(bool immediate)
 		{
 			this.dropped = false;
 
 			Hide();
-			NativeMethods.SetParent(Handle, parenthWnd_);
+			if (host != null)
+				host.Close();
 			Utilities.SetCapture(this, false);
-			parenthWnd_ = IntPtr.Zero;			
 		}
 
 		/// <summary>

@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
+using Janus.Windows.Common;
 
 namespace Janus.Windows.TimeLine
 {
@@ -9,7 +10,7 @@ namespace Janus.Windows.TimeLine
 	/// </summary>
 	internal class JNSAQ : MonthScroller
 	{
-		IntPtr parenthWnd_ = IntPtr.Zero;
+		PopupHost host;
 
 		internal JNSAQ()
 		{
@@ -46,11 +47,12 @@ namespace Janus.Windows.TimeLine
 			// The first row shows three months before the requested month.
 			t_showingDate = month.AddMonths(-3);
 
-			// Parent
-			parenthWnd_ = NativeMethods.SetParent(Handle, IntPtr.Zero);
-
-			Location = pt;
+			// The list is shown in a borderless topmost window of its own (native reparenting
+			// through user32 is not there under Mono).
+			if (host == null)
+				host = new PopupHost();
 			Visible = true;
+			host.Show(this, new Rectangle(pt, Size));
 			Utilities.SetCapture(this, true);
 		}
 
@@ -60,9 +62,10 @@ namespace Janus.Windows.TimeLine
 		/// <param name="cancel">Determines whether the user selection should be cancelled.</param>
 		internal override void UnDrop(bool cancel)
 		{
-			// The saved parent is restored before capture is released, and the result is passed to
+			// The popup window is closed before capture is released, and the result is passed to
 			// calendar only when calendar is set.
-			NativeMethods.SetParent(Handle, parenthWnd_);
+			if (host != null)
+				host.Close();
 			t_timer.Enabled = false;
 			Utilities.SetCapture(this, false);
 			isDragging = false;

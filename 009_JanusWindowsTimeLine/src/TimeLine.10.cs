@@ -165,6 +165,61 @@ namespace Janus.Windows.TimeLine
 		#region | Вevents |
 
 		/// <summary>
+		/// A left press on an item selects it (a move from here drags it), on a group's expand box
+		/// folds or unfolds the group, on a group row selects the group, and on an upper timescale
+		/// drops the calendar down when DropDownNavigator is set.
+		/// </summary>
+		protected override void OnMouseDown( MouseEventArgs e )
+		{
+			base.OnMouseDown( e );
+			Utilities.FocusControl( this );
+			if ( e.Button != MouseButtons.Left || !ValidateEdit() )
+			{
+				return;
+			}
+
+			mouseIsDown = true;
+			RowInfo row = GetAreaAt( e.X, e.Y );
+			switch ( HitTest( e.X, e.Y ) )
+			{
+				case TimeLineArea.TimeLineItem:
+					FocusZone = FocusZone.Items;
+					focusedItem = GetItemAt( e.X, e.Y );
+					q( focusedItem );
+					focusedRow = row;
+					mouseDownLocation = new Point( e.X, e.Y );
+					break;
+				case TimeLineArea.ExpandBox:
+					if ( row.RowType == RowType.Group )
+					{
+						row.Node.Expanded = !row.Expanded;
+						FormatGroupRowList();
+						LayoutItems();
+						base.Invalidate();
+					}
+					else
+					{
+						row.GroupRow.Expanded = !row.GroupRow.Expanded;
+						RebuildRows();
+					}
+					break;
+				case TimeLineArea.GroupRow:
+					FocusZone = FocusZone.Items;
+					focusedItem = null;
+					focusedRow = row;
+					b( row );
+					break;
+				case TimeLineArea.TopTier:
+				case TimeLineArea.MiddleTier:
+					if ( dropDownNavigator )
+					{
+						d( true );
+					}
+					break;
+			}
+		}
+
+		/// <summary>
 		/// Raises the <see cref="E:System.Windows.Forms.Control.MouseUp"/> event.
 		/// </summary>
 		/// <param name="e">A <see cref="T:System.Windows.Forms.MouseEventArgs"/> that contains the event data.</param>
@@ -183,6 +238,9 @@ namespace Janus.Windows.TimeLine
 			dropDownCalendar.ThemeEnabled = b( ThemedArea.DropDownCalendar );
 			dropDownCalendar.CurrentVisualStyle = GetVisualStyle(ThemedArea.DropDownCalendar);
 			dropDownCalendar.FirstDayOfWeek = FirstDayOfWeek;
+			// The calendar is no child of the TimeLine, so it takes its font here; its first font
+			// change lays it out.
+			dropDownCalendar.Font = Font;
 
 			Rectangle r = ClientRectangle;
 			r.Width = 200;

@@ -1059,13 +1059,6 @@ namespace Janus.Windows.TimeLine
 					{
 						text2 = "<" + this.BottomTier.Interval + ">";
 					}
-					// After formatting, every "d" character in the output text is replaced with
-					// the day initial.
-					if (text2.IndexOf("d", 0) >= 0)
-					{
-						string text4 = info1.GetAbbreviatedDayName(time.DayOfWeek).Substring(0, 1);
-						text2 = text2.Replace("d", text4);
-					}
 				}
 				if (this.showWeekNumbers && (this.BottomTier.Interval == TimeLineInterval.Week))
 				{

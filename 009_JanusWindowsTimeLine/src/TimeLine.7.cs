@@ -1477,14 +1477,6 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// Drops the focused item, as when the selection changes.
-		/// </summary>
-		internal void ClearFocusedItem()
-		{
-			focusedItem = null;
-		}
-
-		/// <summary>
 		/// Lays the rows out again, building the row tree first when there is none yet.
 		/// </summary>
 		internal void UpdateLayouts()

@@ -1431,18 +1431,17 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// When editing is allowed, the drop-down calendar handles dialog keys first, except Tab
-        /// while the calendar has focus. Tab closes any nested drop-down and then the calendar
-        /// itself.
+        /// While the calendar is dropped down, it handles dialog keys first, except Tab while the
+        /// calendar has focus. Tab closes any nested drop-down and then the calendar itself.
         /// </summary>
         protected override bool ProcessDialogKey(Keys keyData)
         {
 
-            if (this.allowEdit)
+            if (this.calendarDropped)
             {
                 if (this.calendarFocused && keyData == Keys.Tab)
                 {
-                    if (this.allowEdit)
+                    if (this.calendarDropped)
                     {
                         if (this.dropDownCalendar.monthDropDown != null && this.dropDownCalendar.monthDropDown.isDragging)
                         {

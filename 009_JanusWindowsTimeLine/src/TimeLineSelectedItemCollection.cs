@@ -94,13 +94,12 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Each change to the selection repaints the control and drops the focused item, so focus
-        /// never stays on a deselected entry.
+        /// Each change to the selection repaints the control and raises its SelectedItemsChanged.
         /// </summary>
         private void InvalidateTimeLine()
         {
             timeLine.Invalidate();
-            timeLine.ClearFocusedItem();
+            timeLine.RaiseSelectedItemsChanged();
         }
 
         /// <summary>

@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Drawing;
 using System.IO;
+using System.Reflection;
 using System.Windows.Forms;
 using Janus.Windows.Common;
 using Janus.Windows.TimeLine;
@@ -73,6 +74,88 @@ public class TimeLineTests : IDisposable
                 return y;
         }
         return -1;
+    }
+
+    // A left click at (x, y) through the control's own mouse handlers.
+    private static void Click(Control control, int x, int y)
+    {
+        foreach (string handler in new string[] { "OnMouseDown", "OnMouseUp" })
+        {
+            typeof(Control).GetMethod(handler, BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(control, new object[] { new MouseEventArgs(MouseButtons.Left, 1, x, y, 0) });
+            Application.DoEvents();
+        }
+    }
+
+    private bool Key(Keys key)
+    {
+        return (bool)typeof(TimeLine).GetMethod("ProcessDialogKey", BindingFlags.NonPublic | BindingFlags.Instance)
+            .Invoke(timeLine, new object[] { key });
+    }
+
+    // The first client point that HitTest gives as area.
+    private Point Find(TimeLineArea area)
+    {
+        for (int y = 0; y < timeLine.Height; y++)
+            for (int x = 0; x < timeLine.Width; x++)
+                if (timeLine.HitTest(x, y) == area)
+                    return new Point(x, y);
+        throw new InvalidOperationException("no " + area);
+    }
+
+    [Fact]
+    public void AClickSelectsTheItemAndEnterEditsIt()
+    {
+        int changes = 0;
+        timeLine.SelectedItemsChanged += (sender, e) => changes++;
+        int x = timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
+        Click(timeLine, x, RowOf("Plan", x));
+        Assert.Equal(1, timeLine.SelectedItems.Count);
+        Assert.Same(Item("Plan"), timeLine.SelectedItems[0].Item);
+        Assert.True(changes > 0);
+
+        // Enter goes to the drop-down calendar only while it is dropped down; here it edits the item.
+        TimeLineItem editing = null;
+        timeLine.EditingItem += (sender, e) => editing = e.Item;
+        Key(Keys.Enter);
+        Assert.Same(Item("Plan"), editing);
+    }
+
+    [Fact]
+    public void AClickOnAGroupsExpandBoxFoldsAndUnfoldsIt()
+    {
+        int x = timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
+        Point box = Find(TimeLineArea.ExpandBox);
+        Click(timeLine, box.X, box.Y);
+        Redraw();
+        Assert.Equal(-1, RowOf("Plan", x));
+        Click(timeLine, box.X, box.Y);
+        Redraw();
+        Assert.True(RowOf("Plan", x) >= 0);
+    }
+
+    [Fact]
+    public void AClickOnTheUpperScaleDropsTheCalendarWhoseDayBecomesTheFirstDate()
+    {
+        Point header = Find(TimeLineArea.MiddleTier);
+        Click(timeLine, header.X, header.Y);
+        Calendar calendar = timeLine.DropDownCalendar;
+        Assert.True(calendar.Visible);
+        // Escape closes it as cancelled.
+        Assert.True(Key(Keys.Escape));
+        Assert.False(calendar.Visible);
+        Assert.Equal(day.AddDays(-1), timeLine.FirstDate);
+
+        Click(timeLine, header.X, header.Y);
+        DateTime picked = day.AddDays(9);
+        Point at = Point.Empty;
+        for (int y = 0; y < calendar.Height && at.IsEmpty; y++)
+            for (int x = 0; x < calendar.Width && at.IsEmpty; x++)
+                if (calendar.GetDateAt(x, y) == picked)
+                    at = new Point(x, y);
+        Click(calendar, at.X, at.Y);
+        Assert.False(calendar.Visible);
+        Assert.Equal(picked, timeLine.FirstDate);
     }
 
     [Fact]
