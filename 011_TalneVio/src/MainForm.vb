@@ -385,7 +385,7 @@ Public Class MainForm
     End Function
 
     Private Sub OpenReport(ByVal mode As ZallaLix.clsReportCriteria.eReportMode)
-        frmReportWizard.OpenForIndividualReport(New ZallaLix.clsReportCriteria With {.reportMode = mode}, False)
+        frmReportWizard.OpenForIndividualReport(New ZallaLix.clsReportCriteria With {.reportMode = mode, .reportType = ZallaLix.clsReportCriteria.eReportType.eShort}, False)
     End Sub
 
     Private Sub commandManager_CommandClick(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles commandManager.CommandClick

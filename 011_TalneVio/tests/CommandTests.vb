@@ -79,6 +79,87 @@ Public Class CommandTests
         Assert.True((New SRBusinessLogic.SRBLUserSecurity).AuthenticateUser(user, "secret2"))
     End Sub
 
+    ' The rows a window's result grid lists, each as its cells' text joined.
+    Private Shared Function Listed(ByVal window As Form, ByVal grid As String) As List(Of String)
+        Dim table As DataTable = CType(CType(EventHandlerTests.Member(window, grid), Janus.Windows.GridEX.GridEX).DataSource, DataTable)
+        Return table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+    End Function
+
+    ' Tools: Find People lists a contact's residential buyer profile and finds it by a price it takes, not by
+    ' one above its range; Find Transactions lists a saved sale and finds it by its property's name.
+    <Fact>
+    Public Sub ToolsSearchesFindASavedContactAndDeal()
+        Dim user As String = LogInWithRights(True)
+        Dim buyer As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Bea", .LastName = "Buyer" & user, .FileAs = "Buyer" & user & ", Bea", .OwnerID = user, .WhoEntered = user,
+            .ProfileCollection = New ZallaLix.clsAddressBookProfileCollection}
+        buyer.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileBuyerResidential With {.MarkToSave = True, .ABookProfileDealStatusIsActive = "True", .PriceFrom = "100000", .PriceTo = "500000"})
+        Call (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(user, buyer)
+        Dim plaza As New ZallaLix.clsProperty With {.PropertyTypeUC_FK = "3", .PropertyFileAsName = "Search plaza " & user, .PropertyCity = "Capital City"}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(plaza))
+        Call (New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = "Plaza sale " & user, .DealType_FK = "2",
+            .DealBrokeragePropertyUC_FK = plaza.PropertyUC, .DealBrokerageAskingPrice = "900000", .DealBrokerageWhoEnteredUserLogin_FK = user})
+
+        Dim messages As New List(Of String)
+        Dim found As New List(Of String)
+        Dim openings As New Dictionary(Of String, Action) From {
+            {"Find People", Sub()
+                                MenuItem("&Tools", "Find People", "Buyers").PerformClick()
+                                Dim f As CPReverseSearchForm = Application.OpenForms.OfType(Of CPReverseSearchForm)().Single()
+                                EventHandlerTests.Member(f, "optResidential").Checked = True
+                                EventHandlerTests.Click(f, "cmdContinue")
+                                found.Add("all " & String.Join(";", Listed(f, "gexResults")))
+                                Dim price As Object = EventHandlerTests.Member(EventHandlerTests.Member(f, "ProfileSearchControl"), "txtPrice")
+                                For Each value As Decimal In {300000D, 900000D}
+                                    price.Value = value
+                                    EventHandlerTests.Click(f, "cmdSearch")
+                                    found.Add(value & " " & String.Join(";", Listed(f, "gexResults")))
+                                Next
+                            End Sub},
+            {"Find Transactions", Sub()
+                                      MenuItem("&Tools", "Find Transactions").PerformClick()
+                                      Dim f As PropertyDealSearchForm = Application.OpenForms.OfType(Of PropertyDealSearchForm)().Single()
+                                      Dim tabs As Janus.Windows.UI.Tab.UITab = EventHandlerTests.Member(f, "tabDealCriteria")
+                                      tabs.SelectedTab = tabs.TabPages(2)
+                                      found.Add("sales " & String.Join(";", Listed(f, "gexResults")))
+                                  End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, Nothing, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Contains(buyer.FileAs, found(0))
+        Assert.Contains(buyer.FileAs, found(1))
+        Assert.Equal("900000 ", found(2))
+        Assert.Equal({"No results found."}, messages)
+        Assert.Contains("Plaza sale " & user, found(3))
+    End Sub
+
+    ' Tools, Reports: the contacts and properties reports are made from the wizard's Finish and their viewer shows the
+    ' saved records' rows; the transactions report opens its wizard too (its rows depend on every deal of the
+    ' database having its kind's row, which other tests' deals lack).
+    <Fact>
+    Public Sub ToolsReportsShowTheSavedRecords()
+        Dim user As String = LogInWithRights(True)
+        Dim plaza As New ZallaLix.clsProperty With {.PropertyTypeUC_FK = "3", .PropertyFileAsName = "Report plaza " & user, .PropertyCity = "Capital City"}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(plaza))
+        Dim shown As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f) EventHandlerTests.Click(f, "cmdNext")},
+            {GetType(frmReportViewer), Sub(f)
+                                           Dim report As Object = CType(EventHandlerTests.Member(f, "CrystalReportViewer1"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource
+                                           For Each table As DataTable In CType(EventHandlerTests.Member(report, "Tables"), List(Of DataTable))
+                                               shown.AddRange(table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+                                           Next
+                                           f.Close()
+                                       End Sub}}
+        Dim openings As New Dictionary(Of String, Action)
+        For Each report As String In {"Contacts", "Properties", "Transactions"}
+            Dim text As String = report
+            openings(text) = Sub() MenuItem("&Tools", "Reports", text).PerformClick()
+        Next
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Contains(shown, Function(row) row.Contains("|Sam||Search|"))
+        Assert.Contains(shown, Function(row) row.Contains(plaza.PropertyFileAsName))
+    End Sub
+
     ' The main window's New follows the current folder: shown disabled for the calculators, and for
     ' the contacts its click opens a new contact.
     <Fact>

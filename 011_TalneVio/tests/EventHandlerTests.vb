@@ -8,9 +8,12 @@ Imports Xunit
 ''' </summary>
 Public Class EventHandlerTests
 
-    ' A control of a window by its field name (the designer declares them Friend).
+    ' A control of a window by its field name (the designer declares them Friend), or another field of it.
     Friend Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
-        Return owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(owner, Nothing)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim shown As PropertyInfo = owner.GetType().GetProperty(name, flags)
+        If shown Is Nothing Then Return owner.GetType().GetField(name, flags).GetValue(owner)
+        Return shown.GetValue(owner, Nothing)
     End Function
 
     Friend Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)

@@ -48,7 +48,8 @@ namespace Janus.Windows.GridEX.EditControls
         public event EventHandler ValueChanged;
 
         /// <summary>The number (decimal), or DBNull/0/Nothing for an empty box as NullBehavior says; Nothing set in code
-        /// (as the designers set it) stays Nothing under the DBNull behaviours.</summary>
+        /// (as the designers set it), or an empty Text set in code (as the profile searches show an empty profile and
+        /// read the box back into a string), stays Nothing under the DBNull behaviours.</summary>
         [Bindable(true)]
         public object Value
         {
@@ -105,7 +106,7 @@ namespace Janus.Windows.GridEX.EditControls
         public override string Text
         {
             get => base.Text;
-            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = DBNull.Value; else base.Text = value; }
+            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else base.Text = value; }
         }
 
         protected override void OnTextChanged(EventArgs e)
