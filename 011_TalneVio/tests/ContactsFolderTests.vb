@@ -9,7 +9,7 @@ Imports Xunit
 Public Class ContactsFolderTests
 
     ' The Contacts folder of a fresh folder list in the main window, at the Basic level (the demo's).
-    Private Shared Function ContactsFolder() As MainForm
+    Friend Shared Function ContactsFolder() As MainForm
         WindowsOpenTests.WithMainWindow()
         ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic
         GetType(TalneVioApp).GetField("mRootFolder", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(TalneVioApp.ab, New RootFolder)
@@ -21,13 +21,13 @@ Public Class ContactsFolderTests
     End Function
 
     ' The record rows of the current folder's grid.
-    Private Shared Function Rows(ByVal main As MainForm) As List(Of Janus.Windows.GridEX.GridEXRow)
+    Friend Shared Function Rows(ByVal main As MainForm) As List(Of Janus.Windows.GridEX.GridEXRow)
         Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
         Return grid.GetRows().Where(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).ToList()
     End Function
 
     ' A command of the main window's toolbar, by its text.
-    Private Shared Function Command(ByVal main As MainForm, ByVal text As String) As ToolStripItem
+    Friend Shared Function Command(ByVal main As MainForm, ByVal text As String) As ToolStripItem
         Return CType(EventHandlerTests.Member(main, "tbStandard"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = text)
     End Function
 
