@@ -58,7 +58,10 @@ Public Class MassDocumentsForm
     End Sub
 
     Private Sub cmdChooseContacts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChooseContacts.Click
+        ' the chooser moves a row's code and name into the chosen table column by column
         Dim chosen As New DataTable
+        chosen.Columns.Add("Value")
+        chosen.Columns.Add("Display")
         Dim f As New frmChooseContact
         f.OpenChooseFormWithSearch(chosen, "Value", 0, "Choose Contacts", True)
         SetContacts(TalneVio.Global.Functions.Data.GetCommaSeparatedStringFromDataTable(chosen, "Value", False, "", False, ",", False))
