@@ -160,6 +160,61 @@ Public Class CommandTests
         Assert.Contains(shown, Function(row) row.Contains(plaza.PropertyFileAsName))
     End Sub
 
+    ' The item of a window's command bar with the text given, as the user clicks it.
+    Private Shared Sub ClickBarItem(ByVal window As Form, ByVal text As String)
+        CType(EventHandlerTests.Member(window, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = text).PerformClick()
+    End Sub
+
+    ' Tools, admin: Admin Options saves a property setting through its settings window; User Accounts' New makes a
+    ' user through the user window, his password kept. With the named licences all taken (the demo licence has one
+    ' user) New offers the licence window, whose Add An Inactive User makes him inactive (the login refuses him until
+    ' a licence is free).
+    <Fact>
+    Public Sub ToolsAdminSavesASettingAndMakesAUser()
+        LogInWithRights(True)
+        Dim addTenant As Boolean = Not CBool(ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.AddRentRollTenantToAddressBook)
+        Dim newUser As String = "n" & New Random().Next(100000, 999999)
+        Dim security As New SRBusinessLogic.SRBLUserSecurity
+        Dim licencesTaken As Boolean = security.GetLicenseSchema() = FenriLio.Enums.eLicenseSchema.eNamed AndAlso security.GetNumberLicenses() <= security.GetNumberActiveUsers()
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmAdmin), Sub(f) EventHandlerTests.Click(f, "cmdPropertySettings")},
+            {GetType(frmAdminPropertySettings), Sub(f)
+                                                    EventHandlerTests.Member(f, If(addTenant, "optYesAddTenant", "optNoAddTenant")).Checked = True
+                                                    EventHandlerTests.Click(f, "cmdSave")
+                                                End Sub},
+            {GetType(UserAccountsForm), Sub(f)
+                                            ClickBarItem(f, "New")
+                                            If licencesTaken Then EventHandlerTests.Click(Application.OpenForms.OfType(Of frmAddUsers)().Single(), "cmdAddInactiveUser")
+                                        End Sub},
+            {GetType(UserForm), Sub(f)
+                                    Dim contact As Object = EventHandlerTests.Member(f, "ContactControl1")
+                                    Dim account As Object = EventHandlerTests.Member(f, "UserControl1")
+                                    EventHandlerTests.Member(contact, "txtFullName").Text = "Nina New"
+                                    EventHandlerTests.Member(account, "txtUserName").Text = newUser
+                                    EventHandlerTests.Member(account, "txtPassword").Text = "welcome1"
+                                    EventHandlerTests.Member(account, "txtConfirmPassword").Text = "welcome1"
+                                    ClickBarItem(f, "Save")
+                                    ClickBarItem(f, "Close")
+                                End Sub}}
+        Dim messages As New List(Of String)
+        Dim openings As New Dictionary(Of String, Action) From {
+            {"Admin Options", Sub() MenuItem("&Tools", "Admin Options...").PerformClick()},
+            {"User Accounts", Sub() MenuItem("&Tools", "User Accounts...").PerformClick()}}
+        ' the demo's level, as the start reads it from the licence (the admin window lists the options of its level)
+        Dim level As Integer = ZallaLix.clsSYSATRAGlobal.SoftwareLevel
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic
+        Dim failed As List(Of String)
+        Try
+            failed = WindowsOpenTests.Failures(openings, drive, messages)
+        Finally
+            ZallaLix.clsSYSATRAGlobal.SoftwareLevel = level
+        End Try
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal(addTenant, CBool((New SRBusinessLogic.SRBLAdmin).GetAdminSettings().PropertySettings.AddRentRollTenantToAddressBook))
+        Assert.True(security.AuthenticateUser(newUser, "welcome1"))
+        Assert.Equal(Not licencesTaken, security.CheckIfActive(newUser))
+    End Sub
+
     ' The main window's New follows the current folder: shown disabled for the calculators, and for
     ' the contacts its click opens a new contact.
     <Fact>
