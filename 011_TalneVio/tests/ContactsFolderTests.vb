@@ -117,4 +117,37 @@ Public Class ContactsFolderTests
         main.Dispose()
     End Sub
 
+    ' The contacts list's row of the contact made current and opened by Open.
+    Private Shared Function OpenFromTheList(ByVal main As MainForm, ByVal uc As Integer) As ContactForm
+        Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
+        grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(uc)).Position
+        Command(main, "&Open").PerformClick()
+        Return ContactWindow(uc)
+    End Function
+
+    ' A buyer's and an investor's profile come back in the contact window with their kind and their
+    ' values, and the contact is saved again with both kinds kept.
+    <Fact>
+    Public Sub ProfilesComeBackWithTheirKindAndValues()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Pat", .LastName = "P" & userID, .FileAs = "P" & userID & ", Pat", .WhoEntered = userID, .ProfileCollection = New ZallaLix.clsAddressBookProfileCollection}
+        contact.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileBuyerCommercial With {.ABookProfileDealStatusIsActive = "True", .PriceTo = "900000", .MarkToSave = True})
+        contact.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileInvestorResidential With {.ABookProfileDealStatusIsActive = "True", .PriceTo = "400000", .MarkToSave = True})
+        Dim uc As Integer = book.SaveContactInfo(userID, contact)
+        Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Dim profiles As Object = EventHandlerTests.Member(f, "ContactProfileCollectionControl")
+        For Each shown As Object() In {New Object() {0, "Buyer", 900000D}, New Object() {1, "Investor", 400000D}}
+            EventHandlerTests.Member(profiles, "cmbProfiles").SelectedIndex = shown(0)
+            Assert.Equal(shown(1), EventHandlerTests.Member(profiles, "cmbProfileType").Text)
+            Assert.Equal(shown(2), EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value)
+        Next
+        Assert.True(f.SaveContactInfo())
+        f.Close()
+        Dim back As ZallaLix.clsAddressBookProfileCollection = book.GetContactInfo(uc).ProfileCollection
+        Assert.IsType(Of ZallaLix.clsAddressBookProfileBuyerCommercial)(back(0))
+        Assert.Equal(400000.0, Val(CType(back(1), ZallaLix.clsAddressBookProfileInvestorResidential).PriceTo))
+        TalneVioApp.MainForm.Dispose()
+    End Sub
+
 End Class

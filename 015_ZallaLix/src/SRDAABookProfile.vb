@@ -189,6 +189,8 @@ Public Class SRDAABookProfile
 		profile.ABookProfileUC = dr("ABookProfileUC") & ""
 		profile.ABookUC_FK = dr("ABookUC_FK") & ""
 		profile.ABookProfileNum = dr("ABookProfileNum") & ""
+		profile.ABookProfileClassTypeUC_FK = dr("ABookProfileClassTypeUC_FK") & ""
+		profile.ABookProfileDealViewTypeUC_FK = dr("ABookProfileDealViewTypeUC_Fk") & ""
 		profile.ABookProfileDealStatusIsActive = dr("ABookProfileDealStatusIsActive") & ""
 		profile.ABookProfilePropertyTypes = dr("ABookProfilePropertyTypes") & ""
 		profile.ABookProfileStates = dr("ABookProfileStates") & ""
