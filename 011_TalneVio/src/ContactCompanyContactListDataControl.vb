@@ -65,7 +65,7 @@ Public Class ContactCompanyContactListDataControl
         dt = TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookUniqueCode AS Value, ABookFileAs AS Display FROM tblAddressBook WHERE ABookDeleted = 0 AND ABookUniqueCode IN (" & ucs & ") ORDER BY ABookFileAs", False)
         mLoading = True
         TalneVio.Global.Functions.GridEx.FillGridExWithDataTable(gexContacts, dt, True, False, True, False, False, False)
-        cmbMainContact.FillComboboxWithDataTable(dt, False, True)
+        cmbMainContact.FillComboboxWithDataTable(dt.Copy, False, True)
         cmbAddressTo.FillComboboxWithDataTable(dt.Copy, False, True)
         cmbMainContact.SetComboSelectionValue(company.ABookMainContactUC_FK & "")
         cmbAddressTo.SetComboSelectionValue(company.ABookAddressToContactUC_FK & "")

@@ -150,4 +150,28 @@ Public Class ContactsFolderTests
         TalneVioApp.MainForm.Dispose()
     End Sub
 
+    ' A person given a company in the contact window is listed in the company's Company Contacts and
+    ' offered as its main contact; the person's window shows the company again.
+    <Fact>
+    Public Sub APersonLinkedToACompanyShowsInItsCompanyContacts()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim companyUC As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookCompany With {.CompanyName = "Link Co " & userID, .FileAs = "Link Co " & userID, .WhoEntered = userID})
+        Dim personUC As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Lee", .LastName = "L" & userID, .FileAs = "L" & userID & ", Lee", .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim person As ContactForm = OpenFromTheList(main, personUC)
+        TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(EventHandlerTests.Member(EventHandlerTests.Member(person, "ContactControl"), "cmbCompany"), CStr(companyUC))
+        Assert.True(person.SaveContactInfo())
+        person.Close()
+        Dim company As ContactForm = OpenFromTheList(main, companyUC)
+        Dim list As Object = EventHandlerTests.Member(company, "ContactCompanyContactListDataControl")
+        Assert.Equal({"L" & userID & ", Lee"}, CType(EventHandlerTests.Member(list, "gexContacts"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Display").Text))
+        Assert.True(EventHandlerTests.Member(list, "cmbMainContact").SetComboSelectionValue(CStr(personUC)) >= 0)
+        company.Close()
+        person = OpenFromTheList(main, personUC)
+        Assert.Equal("Link Co " & userID, EventHandlerTests.Member(EventHandlerTests.Member(person, "ContactControl"), "cmbCompany").Text)
+        person.Close()
+        main.Dispose()
+    End Sub
+
 End Class

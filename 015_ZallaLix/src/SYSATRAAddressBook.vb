@@ -185,6 +185,32 @@ Public Class SYSATRAAddressBook
             Dim daplan As New SYSATRAAddressBookActionPlan(gCompany, gApplication)
             daplan.SaveABookActionPlanCollection(Contact.UniqueCode, Contact.ActionPlanCollection)
         End If
+        If TypeOf Contact Is clsAddressBookIndividual Then
+            SaveCompanyContacts(Contact.UniqueCode, CType(Contact, clsAddressBookIndividual).ContactCompanyUCList, True)
+        ElseIf TypeOf Contact Is clsAddressBookCompany Then
+            SaveCompanyContacts(Contact.UniqueCode, CType(Contact, clsAddressBookCompany).CompanyContactUCList, False)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' One side's pairs of tblCompanyContacts as its list names them: a person's companies (isPerson) or a
+    ''' company's contacts. A list left Nothing keeps the pairs; codes that are not above 0 are skipped.
+    ''' </summary>
+    Private Sub SaveCompanyContacts(ByVal ABookUC As Integer, ByVal UCList As String, ByVal isPerson As Boolean)
+        If UCList Is Nothing Then Exit Sub
+        SQL = "usp_DeleteCompanyContacts"
+        InitializeCommand()
+        AddParameter(IIf(isPerson, "@ContactABookUC_FK", "@CompanyABookUC_FK"), SqlDbType.Int, 4, ABookUC)
+        ExecuteStoredProcedure()
+        For Each uc As String In Split(UCList, ",")
+            If Val(uc) > 0 Then
+                SQL = "usp_AddCompanyContact"
+                InitializeCommand()
+                AddParameter("@ContactABookUC_FK", SqlDbType.Int, 4, IIf(isPerson, ABookUC, CInt(Val(uc))))
+                AddParameter("@CompanyABookUC_FK", SqlDbType.Int, 4, IIf(isPerson, CInt(Val(uc)), ABookUC))
+                ExecuteStoredProcedure()
+            End If
+        Next
     End Sub
 
     ''' <summary>
@@ -290,6 +316,18 @@ Public Class SYSATRAAddressBook
             contact.MemberEntityCollection = New SYSATRAEntityMember(gCompany, gApplication).GetEntityMemberCollectionOnEntity(UniqueCode)
         End If
         contact.ActionPlanCollection = New SYSATRAAddressBookActionPlan(gCompany, gApplication).GetABookActionPlanCollection(UniqueCode)
+
+        ' A person's companies, a company's contacts.
+        Dim ucs As String = ""
+        For Each row As DataRow In GetABookTable("usp_GetCompanyContacts", UniqueCode).Rows
+            If TypeOf contact Is clsAddressBookIndividual AndAlso Val(row("ContactABookUC_FK") & "") = UniqueCode Then
+                ucs &= IIf(ucs = "", "", ",") & row("CompanyABookUC_FK")
+            ElseIf TypeOf contact Is clsAddressBookCompany AndAlso Val(row("CompanyABookUC_FK") & "") = UniqueCode Then
+                ucs &= IIf(ucs = "", "", ",") & row("ContactABookUC_FK")
+            End If
+        Next
+        If TypeOf contact Is clsAddressBookIndividual Then CType(contact, clsAddressBookIndividual).ContactCompanyUCList = ucs
+        If TypeOf contact Is clsAddressBookCompany Then CType(contact, clsAddressBookCompany).CompanyContactUCList = ucs
 
         Return contact
     End Function

@@ -1765,6 +1765,30 @@ SET NOCOUNT ON
 INSERT INTO tblABookEntryTypeDetail (ABookUniqueCode_FK, ABookEntryTypeUC_FK) VALUES (@ABookUniqueCode_FK, @ABookEntryTypeUC_FK)
 GO
 
+-- A person's companies and a company's contacts (tblCompanyContacts): the pairs either side names, a side's pairs
+-- cleared (the other side given as NULL), one pair added.
+CREATE PROCEDURE usp_GetCompanyContacts
+	@ABookUniqueCode int
+AS
+SELECT ContactABookUC_FK, CompanyABookUC_FK FROM tblCompanyContacts WHERE ContactABookUC_FK = @ABookUniqueCode OR CompanyABookUC_FK = @ABookUniqueCode
+GO
+
+CREATE PROCEDURE usp_DeleteCompanyContacts
+	@ContactABookUC_FK int = NULL,
+	@CompanyABookUC_FK int = NULL
+AS
+SET NOCOUNT ON
+DELETE FROM tblCompanyContacts WHERE ContactABookUC_FK = @ContactABookUC_FK OR CompanyABookUC_FK = @CompanyABookUC_FK
+GO
+
+CREATE PROCEDURE usp_AddCompanyContact
+	@ContactABookUC_FK int,
+	@CompanyABookUC_FK int
+AS
+SET NOCOUNT ON
+INSERT INTO tblCompanyContacts (ContactABookUC_FK, CompanyABookUC_FK) VALUES (@ContactABookUC_FK, @CompanyABookUC_FK)
+GO
+
 -- Every location type (the contact's code is taken and does not filter).
 CREATE PROCEDURE usp_GetABookLocationTypes
 	@ABookUniqueCode int = NULL
