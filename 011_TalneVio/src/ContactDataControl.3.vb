@@ -318,6 +318,8 @@ Partial Public Class ContactDataControl
 
             .AllowEdit = False
         End With
+        ' The full name, phones and e-mail shown are made from the bound row.
+        OnRefreshLists()
     End Sub
 
     Protected Overrides Sub OnAllowEditChanged()

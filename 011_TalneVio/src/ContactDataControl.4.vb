@@ -123,6 +123,9 @@ Partial Public Class ContactDataControl
         Dim layout() As String = Nothing
         If TypeOf Me.myContact Is ZallaLix.clsAddressBookIndividual Then
             layout = Split(CType(Me.myContact, ZallaLix.clsAddressBookIndividual).PhoneLayout, ",")
+        ElseIf Me.myContact Is Nothing AndAlso Me.DataSource IsNot Nothing AndAlso TypeOf Me.BindingContext(Me.DataSource, "usp_GetABookAllInfo_ByEntryType").Current Is DataRowView Then
+            ' The reading pane: the layout of the bound row's contact.
+            layout = Split(CType(Me.BindingContext(Me.DataSource, "usp_GetABookAllInfo_ByEntryType").Current, DataRowView)("ABookPhoneLayout") & "", ",")
         End If
 
         phoneLoadingFlag = True
@@ -479,7 +482,9 @@ Partial Public Class ContactDataControl
         Dim strSaveFileAs As String
         Dim enumABookEntityType As eABookEntityTypes
 
-        If Not DataLoadingFlag Then
+        ' The reading pane (bound to the list's rows) shows the File As saved with the contact; the
+        ' choices are built only where a contact is edited.
+        If Not DataLoadingFlag AndAlso DataSource Is Nothing Then
 
             strSaveFileAs = Me.cmbFileAs.Text
 

@@ -16,6 +16,8 @@ Public Class ContactsSubFolder
 	Inherits ApplicationFolder
 
 	Private WithEvents ContactsGridex As GridEX
+	' The reading pane's contact code: the pane shows a contact as it is bound (the first one too).
+	Private WithEvents ContactsPreviewCode As TextBox
 
 	Public Sub New(ByVal pFolderName As String, ByVal pFolderEntryType As String)
 		MyBase.New()
@@ -101,6 +103,7 @@ Public Class ContactsSubFolder
 		TalneVioApp.MainForm.UpdateProgressBar(15)
 		' Re-attaches the SelectionChanged handler to the grid of the current view.
 		Me.ContactsGridex = CType(mContentViewControl, ContactsGridEXView).GridEX
+		Me.ContactsPreviewCode = CType(Me.PreviewControl, ContactDataControl).txtHoldUniqueCode
 
 		If hideProgress Then TalneVioApp.MainForm.HideProgressBar()
 
@@ -129,12 +132,15 @@ Public Class ContactsSubFolder
 	''' </summary>
 	Dim mLastABookUniqueCode As Long
 
-	Protected Sub UpdateContactInfo(ByVal sender As Object, ByVal e As EventArgs) Handles ContactsGridex.SelectionChanged
+	Protected Sub UpdateContactInfo(ByVal sender As Object, ByVal e As EventArgs) Handles ContactsGridex.SelectionChanged, ContactsPreviewCode.TextChanged
 		Try
 			Dim ucSelected As Long
 
 			' The UC comes from the preview control's text box. An empty box gives 0.
 			ucSelected = Val(CType(Me.PreviewControl, ContactDataControl).txtHoldUniqueCode.Text)
+			' The full name, phones and e-mail shown follow the selected contact (the pane's binding shows
+			' them as it ends).
+			If sender Is ContactsGridex AndAlso ucSelected <> 0 Then CType(Me.PreviewControl, ContactDataControl).RefreshLists = True
 			If ucSelected = mLastABookUniqueCode Then
 				Exit Sub
 			Else

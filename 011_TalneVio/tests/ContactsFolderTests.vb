@@ -174,4 +174,28 @@ Public Class ContactsFolderTests
         main.Dispose()
     End Sub
 
+    ' The reading pane shows the list's current contact in its layout from the first one on: a person's
+    ' full name, the phones of the default layout under their names, the e-mail and the File As; a
+    ' company's name as its File As.
+    <Fact>
+    Public Sub TheReadingPaneShowsTheCurrentContact()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim personUC As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Rae", .LastName = "R" & userID, .FileAs = "R" & userID & ", Rae",
+            .CompanyName = "Pane Co " & userID, .PhoneMobile = "555-0101", .EMail1 = "rae@example.com", .WhoEntered = userID})
+        Dim companyUC As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookCompany With {.CompanyName = "Pane Co " & userID, .FileAs = "Pane Co " & userID, .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim pane As Object = main.CurrentFolder.PreviewControl
+        Dim shown = Function(name As String) CType(EventHandlerTests.Member(pane, name), Control).Text
+        Dim entityType = Function() TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(EventHandlerTests.Member(pane, "cmbABookEntityType"))
+        Assert.Equal(Rows(main)(0).Cells("ABookEntityTypeUC_FK").Text, entityType())
+        Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
+        grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(personUC)).Position
+        Assert.Equal({"1", "Rae R" & userID, "Primary", "Business", "Mobile", "555-0101", "rae@example.com", "R" & userID & ", Rae"},
+                     {entityType(), shown("txtFullName"), shown("lblPhone1"), shown("lblPhone2"), shown("lblPhone3"), shown("txtPhone3"), shown("txtEmail"), shown("cmbFileAs")})
+        grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(companyUC)).Position
+        Assert.Equal({"2", "Pane Co " & userID}, {entityType(), shown("cmbFileAs")})
+        main.Dispose()
+    End Sub
+
 End Class

@@ -1310,7 +1310,7 @@ SET @UserID = ISNULL(@UserID, '')
 SET @TeamString = ISNULL(@TeamString, '0')
 SELECT AB.ABookUniqueCode, AB.ABookSalutation, AB.ABookFirstName, AB.ABookMiddleName, AB.ABookLastName, AB.ABookSuffix,
 	AB.ABookFileAs, AB.ABookCompanyName, AB.ABookWhoEntered, AB.ABookEnterDTStamp, AB.ABookWhoEdit, AB.ABookEditDTStamp,
-	AB.ABookCorpTitle, AB.Email1, AB.Email2, AB.Email3, AB.URL, AB.PhoneAssistant, AB.PhoneBusiness1, AB.PhoneBusiness2,
+	AB.ABookCorpTitle, AB.ABookPhoneLayout, AB.Email1, AB.Email2, AB.Email3, AB.URL, AB.PhoneAssistant, AB.PhoneBusiness1, AB.PhoneBusiness2,
 	AB.PhoneBusinessFax, AB.PhoneCallback, AB.PhoneCar, AB.PhoneCompany, AB.PhoneHome, AB.PhoneHome2, AB.PhoneHomeFax,
 	AB.PhoneISDN, AB.PhoneMobile, AB.PhoneOther, AB.PhoneOtherFax, AB.PhonePager, AB.PhonePrimary, AB.PhoneRadio,
 	AB.PhoneTelex, AB.PhoneTTYTDD, AB.ABookMainPhoneField, AB.ABookDeleted, AB.ABookStatusUC_FK, AB.ABookNotes,
