@@ -95,6 +95,8 @@ Public Class StartTests
         Assert.Empty(seen)
         Assert.Equal("ann", FenriLio.PublicVariables.CurrentUserID)
         Assert.Equal("Baker, Ann", ZallaLix.Global.PublicVariables.CurrentUserContactInfo.LastName & ", " & ZallaLix.Global.PublicVariables.CurrentUserContactInfo.FirstName)
+        ' the first user is a contact of the type of class Salesperson
+        Assert.Equal("'Salesperson'", ZallaLix.Global.PublicVariables.CurrentUserContactInfo.RelatedEntryTypes)
     End Sub
 
     ' The start after the first: the login window signs the user in (the restart hands the login on

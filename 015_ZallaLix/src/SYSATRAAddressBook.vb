@@ -159,7 +159,8 @@ Public Class SYSATRAAddressBook
         InitializeCommand()
         AddParameter("@ABookUniqueCode_FK", SqlDbType.Int, 4, Contact.UniqueCode)
         ExecuteStoredProcedure()
-        For Each entrytype As String In Split(Contact.EntryTypes & "", ",")
+        ' The program's windows and imports hand the contact types on as RelatedEntryTypes, each code in quotes.
+        For Each entrytype As String In Split(Replace(Contact.RelatedEntryTypes & "", "'", ""), ",")
             If Trim(entrytype) <> "" Then
                 SQL = "usp_AddABookEntryTypeDetail"
                 InitializeCommand()
@@ -309,6 +310,8 @@ Public Class SYSATRAAddressBook
             entrytypes &= IIf(entrytypes = "", "", ",") & row("ABookEntryTypeUC")
         Next
         contact.EntryTypes = entrytypes
+        ' quoted, as the contact window lists them (ABookEntryTypeUC IN (...))
+        contact.RelatedEntryTypes = IIf(entrytypes = "", "", "'" & Replace(entrytypes, ",", "','") & "'")
 
         contact.ProfileCollection = New SRDAABookProfile(gCompany, gApplication).GetABookProfileCollection(UniqueCode)
         contact.CustomAttributeCollection = New SYSATRACustomAttribute(gCompany, gApplication).GetCustomAttributeCollection(Enums.eTables.eContactTable, UniqueCode)

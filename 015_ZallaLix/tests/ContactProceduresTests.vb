@@ -45,7 +45,7 @@ Public Class ContactProceduresTests
     Friend Shared Function NewContact(ByVal fileAs As String, Optional ByVal statusUC As Integer = 0) As Long
         Dim contact As New clsAddressBookIndividual
         contact.FileAs = fileAs
-        contact.EntryTypes = "TESTBUY"
+        contact.RelatedEntryTypes = "'TESTBUY'"
         contact.StatusUC_FK = statusUC
         Return (New SYSATRAAddressBook(Company, App)).SaveContactInfo("", contact)
     End Function
@@ -57,7 +57,7 @@ Public Class ContactProceduresTests
         contact.FirstName = "Dana"
         contact.LastName = "Wells"
         contact.FileAs = "Wells, Dana"
-        contact.EntryTypes = "TESTBUY"
+        contact.RelatedEntryTypes = "'Buyer'"
         contact.MainLocation = New clsAddressBookLocation
         contact.MainLocation.LocationTypeUC_FK = "Business"
         contact.MainLocation.City = "Dayton"
@@ -69,6 +69,7 @@ Public Class ContactProceduresTests
         Assert.Equal("Dayton", back.MainLocation.City)
         Assert.Equal("Business", back.MainLocation.LocationTypeUC_FK)
         Assert.Equal("agent1", back.OwnerID)
+        Assert.Equal("'Buyer'", back.RelatedEntryTypes)
 
         back.FileAs = "Wells-Moore, Dana"
         back.MainLocation.City = "Akron"
@@ -92,7 +93,7 @@ Public Class ContactProceduresTests
         Assert.Equal("Left a message", ab.GetActivity(CInt(ab.GetActivityList(uc).Rows(0)("Hidden_UC"))).ABActivityNotes)
 
         ab.DeleteContact(uc, "agent1")
-        Assert.DoesNotContain(ab.GetContacts("TESTBUY", "", Nothing, "").Tables(0).Select(), Function(r) CLng(r("ABookUniqueCode")) = uc)
+        Assert.DoesNotContain(ab.GetContacts("Buyer", "", Nothing, "").Tables(0).Select(), Function(r) CLng(r("ABookUniqueCode")) = uc)
     End Sub
 
     <Fact>
