@@ -119,14 +119,15 @@ Public Class SRNetworkSetupTests
         Return folder
     End Function
 
-    ' A SQL Server stand-in of its own on an empty data folder (the one test.sh starts already holds RealEstate2002).
-    Private Shared Function StartSqlServer(ByRef port As String) As Process
+    ' A SQL Server stand-in of its own on an empty data folder (the one test.sh starts already holds RealEstate2002);
+    ' with "browser" it also answers the named-instance queries of UDP 1434.
+    Private Shared Function StartSqlServer(ByRef port As String, Optional ByVal browser As String = "") As Process
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
         While Not IO.File.Exists(Path.Combine(dir, "stubs/SqlServer/bin/Debug/net48/SqlServer.exe"))
             dir = Path.GetDirectoryName(dir)
         End While
         Dim data As String = Path.Combine(Path.GetTempPath(), "SRNetworkSetupTests" & Guid.NewGuid.ToString("N"))
-        Dim server As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" 0 ""{1}""", Path.Combine(dir, "stubs/SqlServer/bin/Debug/net48/SqlServer.exe"), data)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim server As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" 0 ""{1}"" {2}", Path.Combine(dir, "stubs/SqlServer/bin/Debug/net48/SqlServer.exe"), data, browser)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         port = Text.RegularExpressions.Regex.Match(server.StandardOutput.ReadLine(), "127\.0\.0\.1:(\d+)").Groups(1).Value
         Return server
     End Function
@@ -165,8 +166,10 @@ Public Class SRNetworkSetupTests
     End Sub
 
     <Fact>
-    Public Sub ServerWritesTheKeyAndTheConfigNamingThisComputer()
+    Public Sub ServerWritesTheKeyAndTheConfigNamingThisComputerAndInstallsTheDatabaseOnTheLocalInstance()
         Dim folder As String = ProgramFolder()
+        Dim port As String = Nothing
+        Dim server As Process = StartSqlServer(port, "browser")
         Dim before As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\TalneVio LLC\TalneVio\Database", "NetworkServer", Nothing))
         Try
             Dim seen As New List(Of String)
@@ -177,7 +180,12 @@ Public Class SRNetworkSetupTests
             Assert.Equal(folder & "\bin\", ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath)
             Assert.Equal(Environment.MachineName & "\RealEstate2002", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True))
             Assert.Equal("RealEstate2002", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Database", True, True))
+            Using connection As New SqlClient.SqlConnection("Data Source=127.0.0.1," & port & ";Initial Catalog=RealEstate2002;User ID=sa;Password=sa;Pooling=false")
+                connection.Open()
+                Assert.Equal(3, CInt((New SqlClient.SqlCommand("SELECT COUNT(*) FROM tblABookEntityType", connection)).ExecuteScalar()))
+            End Using
         Finally
+            server.Kill()
             If before IsNot Nothing Then Call (New RegistryFunctions).RegistryWriteKey("Database", "NetworkServer", before, False)
         End Try
     End Sub

@@ -16,7 +16,9 @@ namespace SqlServerStub
     {
         public static string DataDir;
 
-        // SqlServer.exe [port] [data folder]; also SQLSTUB_PORT / SQLSTUB_DATA; defaults 1433 and ./data.
+        // SqlServer.exe [port] [data folder] [browser]; also SQLSTUB_PORT / SQLSTUB_DATA; defaults 1433 and ./data.
+        // "browser" also answers SQL Server Browser's instance queries (SSRP, UDP 127.0.0.1:1434) with this port,
+        // for any instance name, so that a named instance such as (local)\TALNEVIO reaches this server.
         public static int Main(string[] args)
         {
             int port = args.Length > 0 ? int.Parse(args[0]) : int.Parse(Environment.GetEnvironmentVariable("SQLSTUB_PORT") ?? "1433");
@@ -26,6 +28,7 @@ namespace SqlServerStub
             var listener = new TcpListener(IPAddress.Loopback, port);
             listener.Start();
             Console.WriteLine("SQL Server stand-in listening on 127.0.0.1:" + ((IPEndPoint)listener.LocalEndpoint).Port + ", data in " + DataDir);
+            if (args.Length > 2 && args[2] == "browser") StartBrowser(((IPEndPoint)listener.LocalEndpoint).Port);
             while (true)
             {
                 var client = listener.AcceptTcpClient();
@@ -33,6 +36,32 @@ namespace SqlServerStub
                 t.IsBackground = true;
                 t.Start();
             }
+        }
+
+        // SSRP: a CLNT_UCAST_INST (4, instance name) or CLNT_UCAST_EX (3) request is answered by SVR_RESP (5, length,
+        // "ServerName;...;InstanceName;...;IsClustered;No;Version;...;tcp;port;;").
+        static void StartBrowser(int port)
+        {
+            var udp = new UdpClient(new IPEndPoint(IPAddress.Loopback, 1434));
+            Console.WriteLine("SQL Server Browser stand-in on 127.0.0.1:1434");
+            var t = new Thread(() =>
+            {
+                while (true)
+                {
+                    var from = new IPEndPoint(IPAddress.Any, 0);
+                    byte[] q = udp.Receive(ref from);
+                    if (q.Length == 0 || (q[0] != 3 && q[0] != 4)) continue;
+                    string instance = q[0] == 4 ? Encoding.ASCII.GetString(q, 1, q.Length - 1).TrimEnd('\0') : "MSSQLSERVER";
+                    byte[] text = Encoding.ASCII.GetBytes("ServerName;" + Environment.MachineName + ";InstanceName;" + instance +
+                        ";IsClustered;No;Version;12.0.2000.8;tcp;" + port + ";;");
+                    var r = new byte[3 + text.Length];
+                    r[0] = 5; r[1] = (byte)text.Length; r[2] = (byte)(text.Length >> 8);
+                    Buffer.BlockCopy(text, 0, r, 3, text.Length);
+                    udp.Send(r, r.Length, from);
+                }
+            });
+            t.IsBackground = true;
+            t.Start();
         }
     }
 
