@@ -2,7 +2,8 @@ Imports ZallaLix
 Imports FenriLio
 
 ''' <summary>
-''' Folder that lists documents. It only supports quick search and always reloads.
+''' Folder that lists documents. It supports quick search and new items (a new Word or Excel
+''' document) and always reloads.
 ''' </summary>
 Public Class DocumentsFolder
 	Inherits TalneVio.ApplicationFolder
@@ -11,7 +12,7 @@ Public Class DocumentsFolder
 	Private userstring As String
 
 	Public Sub New()
-		Me.mSupportedFeatures = FolderFeatures.QuickSearch
+		Me.mSupportedFeatures = FolderFeatures.QuickSearch Or FolderFeatures.NewItem
 		Me.FolderName = cFolderName
 		Me.FolderEntity = cFolderEntity
 		Me.ImageIndex = 41
@@ -57,7 +58,6 @@ Public Class DocumentsFolder
 
 		Dal = New SRBusinessLogic.SRBLDocuments
 
-		' Load never merges rows into this dataset, so the view is always given an empty set.
 		DataProvider = New TalneVioDataSet
 
 		oSecurity = New SRBusinessLogic.SRBLUserSecurity
@@ -68,10 +68,12 @@ Public Class DocumentsFolder
 			'Create the new Content View that will be used by the IApplicationFolder when it was created
 			'user has the option of changing the view to another view like PreviewView
 			Me.CreateContentViewControl()
+			ListDocuments()
 		Else
 			' Unlike the property and contact folders, the previous selection is not restored
 			' after a refresh.
 			mContentViewControl.DataProvider = DataProvider
+			ListDocuments()
 			Me.mContentViewControl.RefreshGrid()
 			TalneVioApp.ab.AppMainForm.ShowCurrentFolderView()
 		End If
@@ -79,6 +81,18 @@ Public Class DocumentsFolder
 		If hideProgress Then TalneVioApp.MainForm.HideProgressBar()
 
 
+	End Sub
+
+	''' <summary>
+	''' At the Basic level, or when the documents are not loaded by a search, the folder lists the
+	''' user's documents as its view loads them (the view rebinds to the folder's rows only then);
+	''' otherwise the list stays empty until a search.
+	''' </summary>
+	Private Sub ListDocuments()
+		If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Or Not FenriLio.Functions.DataFormat.GetBooleanFromString(ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.LoadDocumentsGridBySearch) Then
+			CType(mContentViewControl, DocumentsGridEXView).LoadDocuments()
+			DataProvider = mContentViewControl.DataProvider
+		End If
 	End Sub
 
 	Protected Overloads Sub CreateContentViewControl()

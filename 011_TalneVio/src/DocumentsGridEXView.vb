@@ -350,7 +350,7 @@ NextIteration:
     End Sub
 
     ' Load documents
-    Private Sub LoadDocuments(Optional ByVal PropertyName As String = "", Optional ByVal ContactName As String = "", Optional ByVal DocumentDescription As String = "")
+    Friend Sub LoadDocuments(Optional ByVal PropertyName As String = "", Optional ByVal ContactName As String = "", Optional ByVal DocumentDescription As String = "")
 
         Dim BL As New SRBusinessLogic.SRBLDocuments
         Dim SecurityBL As New SRBusinessLogic.SRBLUserSecurity

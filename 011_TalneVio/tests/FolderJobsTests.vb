@@ -3,9 +3,24 @@ Imports Xunit
 ''' <summary>
 ''' The To Do, Documents and Calculators folders as the main window opens them (issue 42): to-dos
 ''' listed as soon as saved, opened, edited and deleted; documents imported as a copy and made new;
-''' Mass Doc's contacts; each calculator computing, clearing and printing.
+''' each calculator computing, clearing and printing.
 ''' </summary>
 Public Class FolderJobsTests
+
+    ' The controls a control holds, at every depth.
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ' A command of the current view's own command bars, by its text.
+    Private Shared Function ViewCommand(ByVal main As MainForm, ByVal text As String) As ToolStripItem
+        Return AllControls(main.CurrentContentView).OfType(Of ToolStrip).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Text = text)
+    End Function
+
+    ' A button of a dialog by its text (the file dialog's Open, the input box's OK).
+    Private Shared Sub ClickButton(ByVal f As Form, ByVal text As String)
+        AllControls(f).OfType(Of Button).Single(Function(b) b.Text = text).PerformClick()
+    End Sub
 
     ' The Save and Close command of a to-do window.
     Private Shared Sub SaveAndClose(ByVal f As ToDoForm)
@@ -50,6 +65,46 @@ Public Class FolderJobsTests
         For Each uc As Integer In {first, second}
             Assert.True(CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT Deleted FROM tblToDoItems WHERE ToDoItemUC = " & uc)))
         Next
+        main.Dispose()
+    End Sub
+
+    ' A file imported as a copy (Import Doc: the file chosen, Yes to a copy, its description kept) is stored under
+    ' ImportedDocs and listed; New in the folder makes a Word document (Word chosen, a name given), stored there and listed.
+    <Fact>
+    Public Sub DocumentsAreImportedAsACopyAndMadeNew()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        main.CurrentFolder = TalneVioApp.RootFolder.DocumentsFolder
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "TalneVioDocs" & userID)
+        IO.Directory.CreateDirectory(folder)
+        Dim file As String = IO.Path.Combine(folder, "LeaseOffer" & userID & ".txt")
+        IO.File.WriteAllText(file, "Lease offer")
+        Dim messages As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic), Sub(f)
+                                                                                                     AllControls(f).OfType(Of ComboBox).Single(Function(c) c.Text = "").Text = file
+                                                                                                     ClickButton(f, "Open")
+                                                                                                 End Sub},
+            {GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic), Sub(f) f.DialogResult = DialogResult.Yes},
+            {GetType(frmChooseFileType), Sub(f) EventHandlerTests.Click(f, "cmdOK")},
+            {GetType(Form), Sub(f)
+                                Dim name As TextBox = AllControls(f).OfType(Of TextBox).Single()
+                                If name.Text = "" Then name.Text = "Offer letter " & userID
+                                ClickButton(f, "OK")
+                            End Sub}}
+        Dim descriptions = Function() ContactsFolderTests.Rows(main).Select(Function(r) r.Cells("DocumentDescription").Text).ToList()
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Import Doc", Sub() ViewCommand(main, "Import Doc").PerformClick()}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal("Lease offer", IO.File.ReadAllText(IO.Path.Combine(FenriLio.PublicVariables.locations.Documents, "ImportedDocs", "LeaseOffer" & userID & ".txt")))
+        Assert.Contains("LeaseOffer" & userID, descriptions())
+
+        Assert.True(ContactsFolderTests.Command(main, "&New").Enabled)
+        failed = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"New", Sub() ContactsFolderTests.Command(main, "&New").PerformClick()}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.True(IO.File.Exists(IO.Path.Combine(FenriLio.PublicVariables.locations.Documents, "ImportedDocs", "Offer letter " & userID & ".doc")))
+        Assert.Contains("Offer letter " & userID, descriptions())
         main.Dispose()
     End Sub
 

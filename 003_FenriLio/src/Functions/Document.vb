@@ -194,9 +194,9 @@ Public Class Document
         Dim nm As String
         Dim dl As Integer
 
-        ' An empty path returns Nothing. A path with no backslash is returned whole.
+        ' An empty path returns Nothing. A path with no backslash (nor the system's separator) is returned whole.
         If path <> "" Then
-            dl = InStrRev(path, "\")
+            dl = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
             If dl > 0 Then
                 nm = Mid(path, dl + 1, Len(path) - dl + 1)
             Else
@@ -211,7 +211,7 @@ Public Class Document
         Dim dl2 As Integer
         Dim nm As String
 
-        dl = InStrRev(path, "\")
+        dl = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
         dl2 = InStrRev(path, ".")
         ' With no dot, the name runs to the end of the string. Example: "C:\a\b.txt" gives dl = 5
         ' and dl2 = 7, so Mid(path, 6, 1) = "b".
