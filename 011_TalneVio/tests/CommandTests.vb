@@ -215,6 +215,20 @@ Public Class CommandTests
         Assert.Equal(Not licencesTaken, security.CheckIfActive(newUser))
     End Sub
 
+    ' Tools, Outlook: Export Appointments puts the calendar's appointment into Outlook (the stand-in's folders under a
+    ' fresh user folder).
+    <Fact>
+    Public Sub ToolsOutlookExportsAnAppointment()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", IO.Path.Combine(IO.Path.GetTempPath(), "CommandTests" & Guid.NewGuid.ToString("N")))
+        Dim user As String = LogInWithRights(True)
+        Dim appointment As ZallaLix.clsAppointment = OfficeTests.SavedAppointment(user)
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Export Appointments", Sub() MenuItem("&Tools", "Outlook", "Export Appointments").PerformClick()}})
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.True((New SRBusinessLogic.SRBLAppointment).IsAppointmentSavedInOutlook(appointment.AppointmentsUC))
+        Assert.NotNull((New Microsoft.Office.Interop.Outlook.Application).GetNamespace("MAPI").GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderCalendar).Items.Find("[Subject] = '" & appointment.Subject & "'"))
+    End Sub
+
     ' The main window's New follows the current folder: shown disabled for the calculators, and for
     ' the contacts its click opens a new contact.
     <Fact>

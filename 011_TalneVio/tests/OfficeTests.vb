@@ -32,7 +32,7 @@ Public Class OfficeTests
     End Sub
 
     ' An appointment of the logged-in user as the appointment window saves it, and the calendar loaded again.
-    Private Shared Function SavedAppointment(ByVal user As String) As ZallaLix.clsAppointment
+    Friend Shared Function SavedAppointment(ByVal user As String) As ZallaLix.clsAppointment
         Dim appointment As New ZallaLix.clsAppointment With {.AppointmentsUC = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblAppointments", "AppointmentsUC")),
             .PriorityUC = 2, .StartDateTime = Today.AddHours(33), .EndDateTime = Today.AddHours(34), .Subject = "Showing " & Guid.NewGuid.ToString("N"), .Notes = "Bring the keys",
             .WhoEntered = user, .RelatedUsers = user, .RelatedContacts = "", .RelatedProperties = "", .RecurrencePattern = "", .AppointmentLayout = ""}

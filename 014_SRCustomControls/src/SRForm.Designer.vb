@@ -4,6 +4,9 @@ Partial Class SRForm
     'UserControl overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            ' A dialog ended by Dispose alone (as many windows end theirs) is closed first: under Mono only
+            ' Close ends the dialog's modal loop and gives the window under it back (issue 43).
+            If Modal AndAlso Visible Then Close()
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If

@@ -894,6 +894,7 @@ namespace SqlServerStub
             while (true)
             {
                 var it = new FromItem { Join = join };
+                string fnName = null;
                 if (IsOp("(") && !(Peek().U == "SELECT" || Peek().U == "WITH" || Peek().K == K.Op && Peek().S == "("))
                 {
                     p++; it.Sql = "(" + FromSql(FromItems()) + ")"; ExpectOp(")"); // (a JOIN b ON ...) JOIN c
@@ -912,11 +913,12 @@ namespace SqlServerStub
                         var fn = new ExecArg { Name = it.Table, OutVar = "__tvf" + (++tvfCount) };
                         var save = vars; vars = fn.Vars; List<string> ts; var args = Args(out ts); vars = save;
                         fn.Sql = string.Join("\u0001", args); tvfs.Add(fn);
-                        it.Sql = "temp." + Q(fn.OutVar); it.Table = null;
+                        it.Sql = "temp." + Q(fn.OutVar); fnName = it.Table.Substring(it.Table.LastIndexOf('.') + 1); it.Table = null;
                     }
                 }
                 Accept("AS");
                 if (Cur.K == K.Id && (Cur.Quoted || !Reserved.Contains(Cur.U)) && Cur.U != "WITH") { it.Alias = Cur.S; p++; }
+                else if (fnName != null) it.Alias = fnName; // a function without an alias is named by its name (dbo.fn.Column)
                 if (Is("WITH") && Peek().K == K.Op && Peek().S == "(") { p += 2; while (!AcceptOp(")")) p++; }
                 else if (IsOp("(") && (Peek().U == "NOLOCK" || Peek().U == "READPAST" || Peek().U == "ROWLOCK" || Peek().U == "HOLDLOCK" || Peek().U == "UPDLOCK")) { while (!AcceptOp(")")) p++; }
                 if (it.Table != null) scope.Add(new KeyValuePair<string, string>(it.Alias ?? it.Table, it.Table));
