@@ -60,23 +60,35 @@ Public Class CalendarFolder
 End Class
 
 ''' <summary>
-''' The real estate calculators.
+''' The real estate calculators: the full calculator, and each of its parts (NOI, value and loan,
+''' cash on cash) in a sub-folder of its own; each calculator view defines one view.
 ''' </summary>
 Public Class CalculatorFolder
     Inherits ApplicationFolder
 
     Private Const cFolderName As String = "Calculators"
+    Private mViewType As System.Type = GetType(FullCalculatorView)
 
     Public Sub New()
         MyBase.New()
         mFolderName = cFolderName
         mSupportedFeatures = FolderFeatures.None
+        AddChildFolder(New CalculatorFolder("NOI Calculator", GetType(NOICalculatorView)))
+        AddChildFolder(New CalculatorFolder("Value and Loan Calculator", GetType(ValueLoanCalculatorView)))
+        AddChildFolder(New CalculatorFolder("Cash on Cash Calculator", GetType(CashOnCashCalculatorView)))
+    End Sub
+
+    Private Sub New(ByVal folderName As String, ByVal viewType As System.Type)
+        MyBase.New()
+        mFolderName = folderName
+        mSupportedFeatures = FolderFeatures.None
+        mViewType = viewType
     End Sub
 
     Protected Overrides Function GetTypeOfView(ByVal viewType As ContentViewType) As System.Type
         Select Case viewType
             Case ContentViewType.CalculatorView
-                Return GetType(FullCalculatorView)
+                Return mViewType
         End Select
 
         Return MyBase.GetTypeOfView(viewType)

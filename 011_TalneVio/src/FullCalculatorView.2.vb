@@ -816,6 +816,69 @@ Partial Public Class FullCalculatorView
     End Sub
 #End Region
 
+#Region "Printing"
+    ''' <summary>
+    ''' Prints the three sections as the single-section views print theirs: one row of the shown
+    ''' values, inputs and results, handed to the report wizard as the full calculator's report.
+    ''' </summary>
+    Public Overrides Sub PrintCalculator()
+        Dim ds As New dsPropertyFinancials
+        Dim row As dsPropertyFinancials.vw_Crystal_PropertyDataRow = ds.vw_Crystal_PropertyData.Newvw_Crystal_PropertyDataRow
+
+        ' The report selects by IndividualReportUC, so this key must match the one set below.
+        row.PropertyUC = 1
+        row.PropertyFinancialsRentalIncome = txtRentalIncome.Value
+        row.PropertyFinancialsOtherIncome = txtOtherIncome.Value
+        row.PropertyFinancialsVacancyPercent = txtVacancyPercent.Value
+        row.PropertyFinancialsVacancyDollars = txtVacancyDollars.Value
+        row.PropertyFinancialsEffectiveGrossIncome = txtEffectiveGrossIncome.Value
+        row.PropertyFinancialsManagementExpensePercent = txtManagementExpensePercent.Value
+        row.PropertyFinancialsManagementExpenseDollars = txtManagementExpenseDollars.Value
+        row.PropertyFinancialsOtherExpenses = txtOtherExpenses.Value
+        row.PropertyFinancialsReserveExpenses = txtReplacementReserve.Value
+        row.PropertyFinancialsTotalExpenses = txtTotalReserveAndExpenses.Value
+        row.PropertyFinancialsNOIAfterRR = txtNOIAfterRR.Value
+        row.PropertyFinancialsNOIBeforeRR = txtNOIBeforeRR.Value
+
+        row.PropertyFinancialsPurchasePrice = txtPrice.Value
+        row.PropertyFinancialsCapRate = txtCapRate.Value
+        row.PropertyFinancialsLoanAmount = txtLoanAmount.Value
+        row.PropertyFinancialsLTV = txtLTV.Value
+        row.PropertyFinancialsTerm = txtTerm.Value
+        ' The report receives the displayed text, including "I/O", not the 0 that is saved.
+        row.PropertyFinancialsAmort = cmbAmortization.Text
+        row.PropertyFinancialsInterestRate = txtInterestRate.Value
+        row.PropertyFinancialsMontlyPI = txtMonthlyPI.Value
+        row.PropertyFinancialsAnnualPI = txtAnnualPI.Value
+        row.PropertyFinancialsDSCRBeforeRR = txtDSCRBeforeRR.Value
+        row.PropertyFinancialsDSCRAfterRR = txtDSCRAfterRR.Value
+
+        row.PropertyFinancialsROI_PurchasePrice = txtROIPurchasePrice.Value
+        row.PropertyFinancialsROI_ClosingCostPercent = txtROIClosingCostPercent.Value
+        row.PropertyFinancialsROI_ClosingCostDollars = txtROIClosingCostDollars.Value
+        row.PropertyFinancialsROI_LoanAmount = txtROILoanAmount.Value
+        row.PropertyFinancialsROI_NOI = txtROINOI.Value
+        row.PropertyFinancialsROI_MonthlyPI = txtROIMonthlyPI.Value
+        row.TotalCost = txtROITotalCost.Value
+        row.TotalCashInvestment = txtROITotalCashInvestment1.Value
+        row.NetCashReturn = txtROINetCashReturnYear1.Value
+        row.PrincipalReduction = txtROIPrincipalReduction.Value
+        row.TotalCashReturn = txtROITotalCashReturnYear1.Value
+        row.ROI = txtROI.Value
+        row.CashOnCash = txtCashOnCash.Value
+        row.PropertyNumberIndustrialUnits = 0
+        ds.vw_Crystal_PropertyData.Addvw_Crystal_PropertyDataRow(row)
+
+        Dim criteria As New ZallaLix.clsReportCriteria
+        criteria.reportMode = ZallaLix.clsReportCriteria.eReportMode.eCalculator
+        criteria.IndividualReportUC = 1
+        criteria.PropertyFinancialDS = ds
+        criteria.reportStyle = "Full Calc"
+        criteria.ReportName = ZallaLix.clsReportCriteria.eReportNames.eFullCalc
+        frmReportWizard.OpenForIndividualReport(criteria, False)
+    End Sub
+#End Region
+
 #Region "Mark Calculator To Save"
     ''' <summary>
     ''' Any change to an input field or option ticks the save box. The ROI input fields are in this

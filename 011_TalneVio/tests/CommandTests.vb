@@ -20,7 +20,7 @@ Public Class CommandTests
     End Function
 
     ' The main window's menu item at the path of texts (File, Tools, Reports, ...).
-    Private Shared Function MenuItem(ByVal ParamArray path() As String) As ToolStripItem
+    Friend Shared Function MenuItem(ByVal ParamArray path() As String) As ToolStripItem
         Dim items As ToolStripItemCollection = CType(EventHandlerTests.Member(TalneVioApp.MainForm, "tbMenu"), ToolStrip).Items
         Dim found As ToolStripItem = Nothing
         For Each text As String In path

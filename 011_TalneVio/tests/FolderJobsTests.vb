@@ -108,4 +108,58 @@ Public Class FolderJobsTests
         main.Dispose()
     End Sub
 
+    ' Each calculator of the Calculators folder (the full one, and the NOI, value and loan and cash on cash calculators
+    ' in its sub-folders) computes from typed values, prints them through File, Print Preview (the report viewer shows
+    ' its row) and is emptied by Clear Calculations.
+    <Fact>
+    Public Sub EachCalculatorComputesPrintsAndClears()
+        WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        Dim calculators As ApplicationFolder = TalneVioApp.RootFolder.CalculatorFolder
+        Dim printed As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f) EventHandlerTests.Click(f, "cmdNext")},
+            {GetType(frmReportViewer), Sub(f)
+                                           Dim report As Object = CType(EventHandlerTests.Member(f, "CrystalReportViewer1"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource
+                                           For Each table As DataTable In CType(EventHandlerTests.Member(report, "Tables"), List(Of DataTable))
+                                               printed.AddRange(table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+                                           Next
+                                           f.Close()
+                                       End Sub}}
+        ' the typed values, and the results the calculator shows for them (worked by hand: 5% vacancy of 105,000 is 5,250,
+        ' 4% management of the 99,750 left is 3,990, with 20,000 other expenses the NOI is 75,760; at an 8% cap rate that
+        ' is a price of 947,000, 75% of which is the loan, and with 2% closing costs the cash put in is 255,690, which the
+        ' NOI returns 29.63% of)
+        Dim jobs As New Dictionary(Of String, String()()) From {
+            {"Calculators", {({"txtRentalIncome", "100000", "txtCapRate", "8"}), ({"txtNOIBeforeRR", "100000", "txtPrice", "1250000"})}},
+            {"NOI Calculator", {({"txtRentalIncome", "100000", "txtOtherIncome", "5000", "txtVacancyPercent", "5", "txtManagementExpensePercent", "4", "txtOtherExpenses", "20000"}),
+                                ({"txtVacancyDollars", "5250", "txtEffectiveGrossIncome", "99750", "txtManagementExpenseDollars", "3990", "txtTotalReserveAndExpenses", "23990", "txtNOIBeforeRR", "75760"})}},
+            {"Value and Loan Calculator", {({"txtNOIBeforeRR", "75760", "txtCapRate", "8", "txtLTV", "75"}), ({"txtPrice", "947000", "txtLoanAmount", "710250"})}},
+            {"Cash on Cash Calculator", {({"txtROIPurchasePrice", "947000", "txtROIClosingCostPercent", "2", "txtROILoanAmount", "710250", "txtROINOI", "75760"}), ({"txtROIClosingCostDollars", "18940", "txtROITotalCost", "965940", "txtROITotalCashInvestment1", "255690", "txtCashOnCash", "29.63"})}}}
+        For Each folder As ApplicationFolder In {calculators}.Concat(calculators.Folders.Cast(Of ApplicationFolder))
+            main.CurrentFolder = folder
+            Dim view As CalculatorView = main.CurrentContentView
+            Dim typed() As String = jobs(folder.FolderName)(0)
+            For i As Integer = 0 To typed.Length - 1 Step 2
+                CType(EventHandlerTests.Member(view, typed(i)), Control).Text = typed(i + 1)
+            Next
+            Dim results() As String = jobs(folder.FolderName)(1)
+            For i As Integer = 0 To results.Length - 1 Step 2
+                Assert.True(CDbl(results(i + 1)) = Val(EventHandlerTests.Member(view, results(i)).Value & ""), folder.FolderName & " " & results(i) & " " & EventHandlerTests.Member(view, results(i)).Value)
+            Next
+            printed.Clear()
+            Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+                {folder.FolderName & " printed", Sub() CommandTests.MenuItem("&File", "Print Preview").PerformClick()}}, drive)
+            Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+            For i As Integer = 1 To results.Length - 1 Step 2
+                Assert.Contains(results(i), Assert.Single(printed).Split("|"c))
+            Next
+            EventHandlerTests.Click(view, "cmdClear")
+            For i As Integer = 0 To typed.Length - 1 Step 2
+                Assert.Equal("", CType(EventHandlerTests.Member(view, typed(i)), Control).Text)
+            Next
+        Next
+        main.Dispose()
+    End Sub
+
 End Class
