@@ -22,6 +22,17 @@ Public Class FolderJobsTests
         AllControls(f).OfType(Of Button).Single(Function(b) b.Text = text).PerformClick()
     End Sub
 
+    ' The folders' views and reading panes are disposed with the main window (a control painted and left to the
+    ' finalizer under Mono can end the run).
+    Private Shared Sub CloseMainWindow(ByVal main As MainForm, ByVal folders As IEnumerable(Of ApplicationFolder))
+        For Each folder As ApplicationFolder In folders
+            CloseMainWindow(Nothing, folder.Folders.Cast(Of ApplicationFolder))
+            If folder.CurrentContentView IsNot Nothing Then folder.CurrentContentView.Dispose()
+            If folder.PreviewControl IsNot Nothing Then folder.PreviewControl.Dispose()
+        Next
+        If main IsNot Nothing Then main.Dispose()
+    End Sub
+
     ' The Save and Close command of a to-do window.
     Private Shared Sub SaveAndClose(ByVal f As ToDoForm)
         CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Save and Close").PerformClick()
@@ -65,7 +76,7 @@ Public Class FolderJobsTests
         For Each uc As Integer In {first, second}
             Assert.True(CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT Deleted FROM tblToDoItems WHERE ToDoItemUC = " & uc)))
         Next
-        main.Dispose()
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
     ' A file imported as a copy (Import Doc: the file chosen, Yes to a copy, its description kept) is stored under
@@ -105,7 +116,7 @@ Public Class FolderJobsTests
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.True(IO.File.Exists(IO.Path.Combine(FenriLio.PublicVariables.locations.Documents, "ImportedDocs", "Offer letter " & userID & ".doc")))
         Assert.Contains("Offer letter " & userID, descriptions())
-        main.Dispose()
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
     ' Each calculator of the Calculators folder (the full one, and the NOI, value and loan and cash on cash calculators
@@ -159,7 +170,7 @@ Public Class FolderJobsTests
                 Assert.Equal("", CType(EventHandlerTests.Member(view, typed(i)), Control).Text)
             Next
         Next
-        main.Dispose()
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
 End Class

@@ -16,6 +16,9 @@ Public Class GridViewTests
         For Each name As String In {"Grid A " & userID, "Grid B " & userID}
             ucs.Add((New SRBusinessLogic.SRBLAddressBook).SaveContactInfo("", New ZallaLix.clsAddressBookCompany With {.CompanyName = name, .FileAs = name}))
         Next
+        ' a main window of its own, whose Contacts folder loads the contacts just saved (one left by another test has
+        ' its Contacts folder loaded already)
+        If TalneVioApp.MainForm IsNot Nothing Then TalneVioApp.MainForm.Dispose()
         WindowsOpenTests.WithMainWindow()
         Dim main As MainForm = TalneVioApp.MainForm
         main.CurrentFolder = TalneVioApp.RootFolder.ContactsFolder
