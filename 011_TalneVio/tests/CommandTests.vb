@@ -229,6 +229,47 @@ Public Class CommandTests
         Assert.NotNull((New Microsoft.Office.Interop.Outlook.Application).GetNamespace("MAPI").GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderCalendar).Items.Find("[Subject] = '" & appointment.Subject & "'"))
     End Sub
 
+    ' Tools, Import From Excel: a sheet made with the Excel stand-in, its columns named as TalneVio's contact fields,
+    ' is mapped to them by the wizard and its row comes in as a contact.
+    <Fact>
+    Public Sub ToolsImportFromExcelBringsAContactIn()
+        Dim user As String = LogInWithRights(True)
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "CommandTests" & user & ".xls")
+        Dim book As Object = SRBusinessLogic.Global.Functions.Misc.CreateTheObject("Excel.Application", "localhost").Workbooks.Add()
+        Dim cells(,) As String = {{"First Name", "Last Name"}, {"Ivy", "Import" & user}}
+        For r As Integer = 0 To 1
+            For c As Integer = 0 To 1
+                book.ActiveSheet.Cells(r + 1, c + 1).Value = cells(r, c)
+            Next
+        Next
+        book.SaveAs(file)
+        Dim mapped As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(ExcelImportForm), Sub(f)
+                                           Dim tab As Janus.Windows.UI.Tab.UITab = EventHandlerTests.Member(f, "tabWizard")
+                                           EventHandlerTests.Member(f, "optImportNewBatch").Checked = True
+                                           Do While tab.SelectedIndex < 8
+                                               Select Case tab.SelectedIndex
+                                                   Case 1
+                                                       TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(EventHandlerTests.Member(f, "cmbImportType"), CStr(CInt(FenriLio.Enums.eTables.eContactTable)))
+                                                   Case 2
+                                                       EventHandlerTests.Member(f, "txtFileName").Text = file
+                                                   Case 3
+                                                       mapped.AddRange(CType(EventHandlerTests.Member(f, "dtMapFields"), DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString() & "=" & r(1).ToString()))
+                                                   Case 5
+                                                       EventHandlerTests.Member(f, "txtBatchName").Text = "Batch " & user
+                                               End Select
+                                               EventHandlerTests.Click(f, "cmdNext")
+                                           Loop
+                                       End Sub}}
+        Dim messages As New List(Of String)
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {{"Import From Excel", Sub() MenuItem("&Tools", "Import From Excel").PerformClick()}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"First Name=First Name", "Last Name=Last Name"}, mapped)
+        Assert.Contains("Imported 1 records successfully to Contacts table.", messages)
+        Assert.Equal("Import" & user & ", Ivy", TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookFileAs FROM tblAddressBook WHERE ABookLastName = 'Import" & user & "'", False).Rows(0)(0))
+    End Sub
+
     ' The main window's New follows the current folder: shown disabled for the calculators, and for
     ' the contacts its click opens a new contact.
     <Fact>

@@ -968,7 +968,7 @@ GO
 CREATE PROCEDURE usp_GetImportFieldCodeList
 	@TableContextUC int
 AS
-SELECT F.FieldCode AS Code, F.FieldName AS Name, F.FieldUC, F.FieldTableUC_FK
+SELECT F.FieldCode AS Code, F.FieldName AS Name, F.FieldUC, F.FieldTableUC_FK, F.FieldCode AS Value, F.FieldCode AS Display
 FROM tblFields F
 WHERE F.FieldTableUC_FK IN (SELECT TableUC FROM tblTables WHERE TableContextUC = @TableContextUC)
 	OR F.FieldTableUC_FK IN (SELECT FieldQualifierQualifiedTableUC_FK FROM tblFieldQualifiers WHERE FieldQualifierQualifyingTableUC_FK = @TableContextUC)
