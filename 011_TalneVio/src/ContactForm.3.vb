@@ -573,6 +573,7 @@ Partial Public Class ContactForm
         Dim rc As New ZallaLix.clsReportCriteria
 
         rc.reportMode = clsReportCriteria.eReportMode.eContact
+        rc.reportType = clsReportCriteria.eReportType.eLong
         rc.IndividualReportUC = mUniqueCode
 
         Call frmReportWizard.OpenForIndividualReport(rc, False)

@@ -474,6 +474,22 @@ Partial Public Class frmReportWizard
     End Sub
 
     ''' <summary>
+    ''' A tab the wizard moves to (SetTab) shows the criteria stored for it.
+    ''' </summary>
+    Private Sub uiTabReportControl_SelectedTabChanged(ByVal sender As Object, ByVal e As Janus.Windows.UI.Tab.TabEventArgs) Handles uiTabReportControl.SelectedTabChanged
+        If Not FirstLoad Then LoadTab(uiTabReportControl.SelectedIndex)
+    End Sub
+
+    ''' <summary>
+    ''' The long or short format the user chooses is the report's type (as SaveTab stores it on
+    ''' leaving the tab), also for a Finish on this tab.
+    ''' </summary>
+    Private Sub rdbLongReport_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbLongReport.CheckedChanged
+        If FirstLoad Then Exit Sub
+        myReportCriteria.reportType = IIf(rdbLongReport.Checked, eReportType.eLong, eReportType.eShort)
+    End Sub
+
+    ''' <summary>
     ''' Finish runs the report from any step: the step shown is saved first, as Next would save it.
     ''' </summary>
     Private Sub cmdFinish_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFinish.Click

@@ -8,7 +8,7 @@ Imports Xunit
 Public Class CommandTests
 
     ' The item that shows a command in a bar or in its items' drop-downs, found by its text.
-    Private Shared Function Item(ByVal items As ToolStripItemCollection, ByVal text As String) As ToolStripItem
+    Friend Shared Function Item(ByVal items As ToolStripItemCollection, ByVal text As String) As ToolStripItem
         For Each shown As ToolStripItem In items
             If shown.Text = text Then Return shown
             If TypeOf shown Is ToolStripDropDownItem Then

@@ -198,4 +198,70 @@ Public Class ContactsFolderTests
         main.Dispose()
     End Sub
 
+    ' Runs an action while each dialog of a type in drive is handed, once, to its action (posted, as a
+    ' user's click); what an action throws fails the run (its dialog is closed).
+    Private Shared Sub Driving(ByVal drive As Dictionary(Of Type, Action(Of Form)), ByVal run As Action)
+        Dim done As New HashSet(Of Form), failed As New List(Of String)
+        Dim driver As New Timer With {.Interval = 300}
+        AddHandler driver.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) drive.ContainsKey(x.GetType()) AndAlso x.Visible).ToList()
+                                        If done.Add(f) Then
+                                            Dim dialog As Form = f
+                                            f.BeginInvoke(New Action(Sub()
+                                                                         Try
+                                                                             drive(dialog.GetType())(dialog)
+                                                                         Catch ex As Exception
+                                                                             failed.Add(ex.ToString())
+                                                                             dialog.Close()
+                                                                         End Try
+                                                                     End Sub))
+                                        End If
+                                    Next
+                                End Sub
+        driver.Start()
+        Try
+            run()
+        Finally
+            driver.Dispose()
+        End Try
+        Assert.Empty(failed)
+    End Sub
+
+    ' The texts of the grids a window shows.
+    Private Shared Function GridTexts(ByVal c As Control) As List(Of String)
+        Dim texts As New List(Of String)
+        If TypeOf c Is DataGridView Then
+            Dim grid As DataGridView = CType(c, DataGridView)
+            For i As Integer = 0 To grid.RowCount - 1
+                For j As Integer = 0 To grid.ColumnCount - 1
+                    texts.Add(grid(j, i).Value & "")
+                Next
+            Next
+        End If
+        For Each child As Control In c.Controls
+            texts.AddRange(GridTexts(child))
+        Next
+        Return texts
+    End Function
+
+    ' Print > This Contact: the wizard opens on its last step and Finish shows the contact's long
+    ' report in the report viewer.
+    <Fact>
+    Public Sub TheContactsLongReportShowsItsData()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Ray", .LastName = "Report" & userID, .FileAs = "Report" & userID & ", Ray", .WhoEntered = userID})
+        Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Dim shown As New List(Of String), types As New List(Of ZallaLix.clsReportCriteria.eReportType)
+        Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(wizard) EventHandlerTests.Click(wizard, "cmdNext")},
+            {GetType(frmReportViewer), Sub(viewer)
+                                           shown.AddRange(GridTexts(viewer))
+                                           viewer.Close()
+                                       End Sub}},
+            Sub() CommandTests.Item(CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items, "This Contact").PerformClick())
+        Assert.Contains("Report" & userID & ", Ray", shown)
+        f.Close()
+        TalneVioApp.MainForm.Dispose()
+    End Sub
+
 End Class
