@@ -264,4 +264,37 @@ Public Class ContactsFolderTests
         TalneVioApp.MainForm.Dispose()
     End Sub
 
+    ' The contact window's View All lists the contact's two activities and opens the one chosen for
+    ' edit, its comments shown.
+    <Fact>
+    Public Sub TwoActivitiesShowInViewAllAndOpenForEdit()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim uc As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Ava", .LastName = "A" & userID, .FileAs = "A" & userID & ", Ava", .WhoEntered = userID})
+        For Each note As String In {"Called her", "Sent the listing"}
+            Assert.True(book.SaveActivity(New ZallaLix.clsAddressBookActivity With {.ABActivityABookUC_FK = CStr(uc), .ABActivityTypeUC_FK = "1", .ABActivityNotes = note,
+                .ABActivityDateTimeEntered = CStr(Now), .ABActivityWhoEnteredUserLogin_FK = userID}))
+        Next
+        Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Dim listed As New List(Of String), edited As New List(Of String)
+        Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(ActivityList), Sub(list)
+                                        Dim grid As Janus.Windows.GridEX.GridEX = CType(EventHandlerTests.Member(list, "gexActivity"), Janus.Windows.GridEX.GridEX)
+                                        listed.AddRange(grid.GetRows().Select(Function(r) r.Cells("Comments").Text))
+                                        grid.Row = grid.GetRows().Single(Function(r) r.Cells("Comments").Text = "Sent the listing").Position
+                                        EventHandlerTests.Click(list, "cmdEdit")
+                                        list.Close()
+                                    End Sub},
+            {GetType(ActivityForm), Sub(activity)
+                                        edited.Add(EventHandlerTests.Member(activity, "txtComments").Text)
+                                        activity.Close()
+                                    End Sub}},
+            Sub() EventHandlerTests.Click(EventHandlerTests.Member(f, "ContactControl"), "cmdViewAllAct"))
+        listed.Sort()
+        Assert.Equal({"Called her", "Sent the listing"}, listed)
+        Assert.Equal({"Sent the listing"}, edited)
+        f.Close()
+        TalneVioApp.MainForm.Dispose()
+    End Sub
+
 End Class
