@@ -341,8 +341,10 @@ Public Class AppointmentsForm
 
             Else
                 Dim co As Janus.Windows.Schedule.ScheduleAppointmentOwner = Nothing
+                ' The calendar holds the owners its items carry; without the chosen one, every
+                ' appointment of the range is looked at.
                 If Not cboOwners.SelectedItem.Value Is Nothing Then
-                    co = mSchedule.Owners(cboOwners.SelectedItem.Value)
+                    co = mSchedule.Owners.Cast(Of Janus.Windows.Schedule.ScheduleAppointmentOwner)().FirstOrDefault(Function(o) Equals(o.Value, cboOwners.SelectedItem.Value))
                 End If
                 Dim appointmentList() As Janus.Windows.Schedule.ScheduleAppointment = mSchedule.GetAppointmentsFromRange(range, co)
                 ' More than one match means something besides this appointment overlaps. A single
@@ -474,10 +476,12 @@ Public Class AppointmentsForm
                 
                 ' Insert or update is chosen by the NewAppointment flag passed to
                 ' CreateAppointmentForm.
+                ' The related contacts, properties and users are written with it, as the record read
+                ' back below is written again with the relateds it holds.
                 If NewAppointment Then
-                    objBLAppointment.SaveAppointment(obj)
+                    objBLAppointment.SaveAppointment(obj, True)
                 Else
-                    objBLAppointment.UpdateAppointment(obj)
+                    objBLAppointment.UpdateAppointment(obj, True)
                 End If
 
                 mAppointment.SetValue("ItemType", "Appointment")

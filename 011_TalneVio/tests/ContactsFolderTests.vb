@@ -224,7 +224,7 @@ Public Class ContactsFolderTests
         Finally
             driver.Dispose()
         End Try
-        Assert.Empty(failed)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
     End Sub
 
     ' The texts of the grids a window shows.
@@ -295,6 +295,31 @@ Public Class ContactsFolderTests
         Assert.Equal({"Sent the listing"}, edited)
         f.Close()
         TalneVioApp.MainForm.Dispose()
+    End Sub
+
+    ' Add > Appointment in the contact window opens a new appointment that lists the contact among
+    ' its related contacts, and saves it with the contact.
+    <Fact>
+    Public Sub AnAppointmentAddedFromTheContactCarriesIt()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Abe", .LastName = "Appt" & userID, .FileAs = "Appt" & userID & ", Abe", .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim f As ContactForm = OpenFromTheList(main, uc)
+        Dim related As New List(Of String), appointmentUC As Integer
+        Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(AppointmentsForm), Sub(appointment)
+                                            Dim list As ListBox = CType(EventHandlerTests.Member(appointment, "lvwRelatedContacts"), ListBox)
+                                            related.AddRange(list.Items.Cast(Of Object).Select(Function(i) list.GetItemText(i)))
+                                            EventHandlerTests.Member(appointment, "txtSubject").Text = "Showing " & userID
+                                            appointmentUC = CInt(EventHandlerTests.Member(appointment, "lblUniqueCode").Text)
+                                            CommandTests.Item(CType(EventHandlerTests.Member(appointment, "UiCommandBar1"), ToolStrip).Items, "&Save and Close").PerformClick()
+                                        End Sub}},
+            Sub() CommandTests.Item(CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items, "Appointment").PerformClick())
+        Assert.Equal({"Appt" & userID & ", Abe"}, related)
+        Dim saved As ZallaLix.clsAppointment = (New SRBusinessLogic.SRBLAppointment).GetAppointment(appointmentUC, userID)
+        Assert.Equal({"Showing " & userID, CStr(uc)}, {saved.Subject, saved.RelatedContacts})
+        f.Close()
+        main.Dispose()
     End Sub
 
 End Class
