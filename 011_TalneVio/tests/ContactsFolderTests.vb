@@ -7,6 +7,13 @@ Imports Xunit
 ''' contact window's parts (company contacts, profiles, activities, report, appointment, e-mail).
 ''' </summary>
 Public Class ContactsFolderTests
+    Implements IDisposable
+
+    ' Each test leaves the level as the other tests take it and closes its main window.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
+        If TalneVioApp.MainForm IsNot Nothing Then TalneVioApp.MainForm.Dispose()
+    End Sub
 
     ' The Contacts folder of a fresh folder list in the main window, at the Basic level (the demo's).
     Friend Shared Function ContactsFolder() As MainForm
@@ -114,7 +121,6 @@ Public Class ContactsFolderTests
         Assert.Equal({"Are you sure you want to delete Q" & userID & ", Una? "}, asked)
         Assert.Null(listed("Q" & userID & ", Una"))
         Assert.True(CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ABookDeleted FROM tblAddressBook WHERE ABookUniqueCode = " & personUC)))
-        main.Dispose()
     End Sub
 
     ' The contacts list's row of the contact made current and opened by Open.
@@ -147,7 +153,6 @@ Public Class ContactsFolderTests
         Dim back As ZallaLix.clsAddressBookProfileCollection = book.GetContactInfo(uc).ProfileCollection
         Assert.IsType(Of ZallaLix.clsAddressBookProfileBuyerCommercial)(back(0))
         Assert.Equal(400000.0, Val(CType(back(1), ZallaLix.clsAddressBookProfileInvestorResidential).PriceTo))
-        TalneVioApp.MainForm.Dispose()
     End Sub
 
     ' A person given a company in the contact window is listed in the company's Company Contacts and
@@ -171,7 +176,6 @@ Public Class ContactsFolderTests
         person = OpenFromTheList(main, personUC)
         Assert.Equal("Link Co " & userID, EventHandlerTests.Member(EventHandlerTests.Member(person, "ContactControl"), "cmbCompany").Text)
         person.Close()
-        main.Dispose()
     End Sub
 
     ' The reading pane shows the list's current contact in its layout from the first one on: a person's
@@ -195,7 +199,6 @@ Public Class ContactsFolderTests
                      {entityType(), shown("txtFullName"), shown("lblPhone1"), shown("lblPhone2"), shown("lblPhone3"), shown("txtPhone3"), shown("txtEmail"), shown("cmbFileAs")})
         grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(companyUC)).Position
         Assert.Equal({"2", "Pane Co " & userID}, {entityType(), shown("cmbFileAs")})
-        main.Dispose()
     End Sub
 
     ' Runs an action while each dialog of a type in drive is handed, once, to its action (posted, as a
@@ -261,7 +264,6 @@ Public Class ContactsFolderTests
             Sub() CommandTests.Item(CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items, "This Contact").PerformClick())
         Assert.Contains("Report" & userID & ", Ray", shown)
         f.Close()
-        TalneVioApp.MainForm.Dispose()
     End Sub
 
     ' The contact window's View All lists the contact's two activities and opens the one chosen for
@@ -294,7 +296,6 @@ Public Class ContactsFolderTests
         Assert.Equal({"Called her", "Sent the listing"}, listed)
         Assert.Equal({"Sent the listing"}, edited)
         f.Close()
-        TalneVioApp.MainForm.Dispose()
     End Sub
 
     ' Add > Appointment in the contact window opens a new appointment that lists the contact among
@@ -319,7 +320,6 @@ Public Class ContactsFolderTests
         Dim saved As ZallaLix.clsAppointment = (New SRBusinessLogic.SRBLAppointment).GetAppointment(appointmentUC, userID)
         Assert.Equal({"Showing " & userID, CStr(uc)}, {saved.Subject, saved.RelatedContacts})
         f.Close()
-        main.Dispose()
     End Sub
 
 End Class
