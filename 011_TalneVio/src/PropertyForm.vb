@@ -233,7 +233,8 @@ Partial Public Class PropertyForm
     ''' <summary>
     ''' One row per expense, one column per year under the year's caption, as the collection pairs
     ''' them (Curr the latest year, ColA the one before, ColB two before). The captions come from
-    ''' the stored years, or the current year and the two before it when none is stored.
+    ''' the stored years, or the current year and the two before it when none is stored. A blank row
+    ''' ends the table: ExpenseForm keeps one there for new entries and leaves it out of its count.
     ''' </summary>
     Private Function ExpensesToDataTable(ByVal col As ZallaLix.clsExpensesCollection) As DataTable
         Dim dt As New DataTable("Expenses")
@@ -270,6 +271,7 @@ Partial Public Class PropertyForm
             row("Hidden_MarkToSave") = False
             dt.Rows.Add(row)
         Next
+        dt.Rows.Add(dt.NewRow)
         dt.AcceptChanges()
         Return dt
     End Function

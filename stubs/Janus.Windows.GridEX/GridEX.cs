@@ -80,7 +80,13 @@ namespace Janus.Windows.GridEX
             view.KeyUp += (s, e) => OnKeyUp(e);
             view.KeyPress += (s, e) => { OnKeyPress(e); if (!e.Handled) IncrementalSearch(e.KeyChar); };
             view.Enter += (s, e) => OnEnter(e);
-            view.Leave += (s, e) => OnLeave(e);
+            view.Leave += (s, e) =>
+            {
+                // Leaving the grid ends its edit and adds what was typed into the new-record row, as leaving that row does.
+                if (view.IsCurrentCellInEditMode && !pushing) view.EndEdit();
+                if (rows.Any(r => r.pending != null)) CommitNewRecord();
+                OnLeave(e);
+            };
             RootTable = new GridEXTable();
             Layouts = new GridEXLayoutCollection(this);
             DropDowns = new GridEXDropDownCollection();
@@ -305,14 +311,18 @@ namespace Janus.Windows.GridEX
                 }
                 view.ColumnHeadersVisible = ColumnHeaders != InheritableBoolean.False;
                 view.ReadOnly = AllowEdit == InheritableBoolean.False;
+                // Clearing the view's columns cleared its rows as well: they are shown again.
+                if (view.Columns.Count > 0 && view.RowCount != rows.Count) view.RowCount = rows.Count;
             }
             finally { syncing = false; }
+            PushSelection();
             view.Invalidate();
         }
         #endregion
 
         #region Rows, current row and selection
-        public int RowCount => rows.Count;
+        /// <summary>The rows shown, without the new-record row.</summary>
+        public int RowCount => rows.Count(r => r.RowType != RowType.NewRecord);
         public int RecordCount => rows.Count(r => r.RowType == RowType.Record);
         public GridEXRow GetRow() => current >= 0 && current < rows.Count ? rows[current] : null;
         public GridEXRow GetRow(int position) => rows[position];
@@ -465,7 +475,17 @@ namespace Janus.Windows.GridEX
             else e.Value = cell.Text;
         }
 
+        // Set while an edit's value is written: the caller's handlers of the cell events may call UpdateData, whose end of the
+        // edit would write the value again.
+        private bool pushing;
+
         private void View_CellValuePushed(object sender, DataGridViewCellValueEventArgs e)
+        {
+            pushing = true;
+            try { PushValue(e); } finally { pushing = false; }
+        }
+
+        private void PushValue(DataGridViewCellValueEventArgs e)
         {
             var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
             if (col == null || row.RowType == RowType.GroupHeader) return;
@@ -539,7 +559,7 @@ namespace Janus.Windows.GridEX
         /// <summary>Ends the edit under way and writes the new-record row to the bound list.</summary>
         public void UpdateData()
         {
-            if (view.IsCurrentCellInEditMode) view.EndEdit();
+            if (view.IsCurrentCellInEditMode && !pushing) view.EndEdit();
             if (rows.Any(r => r.pending != null)) CommitNewRecord();
             (GetRow()?.DataRow as IEditableObject)?.EndEdit();
         }
@@ -618,9 +638,11 @@ namespace Janus.Windows.GridEX
         /// <summary>Widens each visible column to fit its header and cells.</summary>
         public void AutoSizeColumns()
         {
-            // Widths are measured first: setting a column's Width lays the view's columns out again.
+            // Widths are measured first: setting a column's Width lays the view's columns out again. The texts are measured
+            // here, as Mono's DataGridViewColumn.GetPreferredWidth gives a fixed 5 pixels.
             var widths = view.Columns.Cast<DataGridViewColumn>().Where(dc => dc.Tag is GridEXColumn)
-                .Select(dc => new { c = (GridEXColumn)dc.Tag, w = dc.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, true) }).ToList();
+                .Select(dc => new { c = (GridEXColumn)dc.Tag, w = rows.Where(r => r.RowType == RowType.Record).Select(r => r.Cells[(GridEXColumn)dc.Tag].Text)
+                    .Prepend(dc.HeaderText).Max(t => TextRenderer.MeasureText(t ?? "", Font).Width) + 12 }).ToList();
             foreach (var x in widths) x.c.Width = x.w;
         }
 

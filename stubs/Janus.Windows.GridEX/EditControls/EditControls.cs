@@ -58,7 +58,12 @@ namespace Janus.Windows.GridEX.EditControls
             {
                 object v = value == null || value is DBNull || (value is string s && s.Trim().Length == 0) ? EmptyValue : value;
                 if (value == null && v is DBNull) v = null;
-                if (!(v is DBNull) && TryParse(Convert.ToString(v, CultureInfo.CurrentCulture), out decimal d)) v = d;
+                if (!(v is DBNull) && v != null)
+                {
+                    // A value that is no number is refused, as typed text is.
+                    if (!TryParse(Convert.ToString(v, CultureInfo.CurrentCulture), out decimal d)) { ShowValue(); return; }
+                    v = d;
+                }
                 bool changed = !Equals(this.value, v);
                 this.value = v;
                 ShowValue();
@@ -91,13 +96,16 @@ namespace Janus.Windows.GridEX.EditControls
             return d.ToString(fmt, CultureInfo.CurrentCulture);
         }
 
-        /// <summary>Reads typed text as a number; currency signs, group separators and brackets for negatives are allowed.</summary>
-        internal static bool TryParse(string text, out decimal d)
+        /// <summary>Reads typed text, or text shown in FormatString, as a number; currency signs (the culture's and those
+        /// the format string writes, as the "$" of "$#,##0;($#,##0)"), group separators and brackets for negatives are allowed.</summary>
+        private bool TryParse(string text, out decimal d)
         {
             text = (text ?? "").Trim();
             bool negative = text.StartsWith("(") && text.EndsWith(")");
             if (negative) text = text.Substring(1, text.Length - 2);
             text = text.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "");
+            foreach (char c in FormatString)
+                if (char.GetUnicodeCategory(c) == UnicodeCategory.CurrencySymbol) text = text.Replace(c.ToString(), "");
             bool ok = decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out d);
             if (ok && negative) d = -d;
             return ok;
@@ -106,7 +114,7 @@ namespace Janus.Windows.GridEX.EditControls
         public override string Text
         {
             get => base.Text;
-            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else base.Text = value; }
+            set { if (TryParse(value, out decimal d)) Value = d; else if ((value ?? "").Trim().Length == 0) Value = null; else ShowValue(); }
         }
 
         protected override void OnTextChanged(EventArgs e)
