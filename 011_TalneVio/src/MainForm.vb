@@ -579,9 +579,10 @@ Public Class MainForm
 #End Region
 
     ''' <summary>
-    ''' Closing the window saves the layout file. While the program runs (its message loop is on)
-    ''' it then ends the session; the first start closes the window before the loop runs, and
-    ''' restarts the program itself.
+    ''' Closing the window saves the layout file, then ends the program and its session; the first
+    ''' start (no layout file read yet) closes the window before its loop runs, and restarts the
+    ''' program itself. (Mono's Application.MessageLoop reads False once any dialog has been shown,
+    ''' so the program went on running in TheMain's last Application.Run.)
     ''' </summary>
     Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         Try
@@ -589,7 +590,7 @@ Public Class MainForm
         Catch ex As Exception
             HandleError(ex, "", False, False)
         End Try
-        If Application.MessageLoop Then TalneVioApp.ab.EndApplication()
+        If TalneVioApp.ReadSettingsFromDS Then TalneVioApp.ab.EndApplication()
     End Sub
 
 End Class

@@ -3,6 +3,9 @@ Partial Class SRForm
 
     'UserControl overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' A dialog ended by Dispose alone would leave its modal state, and its owner disabled, under
+        ' Mono: a dialog still shown modally is closed first.
+        If disposing AndAlso Me.Modal AndAlso Me.Visible Then Me.Close()
         If disposing Then
             ' A dialog ended by Dispose alone (as many windows end theirs) is closed first: under Mono only
             ' Close ends the dialog's modal loop and gives the window under it back (issue 43).
