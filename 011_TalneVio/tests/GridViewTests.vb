@@ -31,6 +31,14 @@ Public Class GridViewTests
         grid.Row = b.Position
         Assert.Equal(CStr(ucs(1)), CType(EventHandlerTests.Member(main.CurrentFolder.PreviewControl, "txtHoldUniqueCode"), Control).Text)
 
+        ' A click on a column header sorts the list, which still shows its rows.
+        Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view,
+            {New DataGridViewCellMouseEventArgs(view.Columns("ABookFileAs").Index, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        Assert.Equal(SortOrder.Ascending, view.Columns("ABookFileAs").HeaderCell.SortGlyphDirection)
+        Assert.Equal(grid.RowCount, view.RowCount)
+        Assert.True(view.RowCount >= 2)
+
         ' The layout file (SRApp.nws) keeps the To Do folder on its Completed view.
         For Each done As Boolean In {True, False}
             Dim uc As Integer = (New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblToDoItems", "ToDoItemUC", "", 0, False)

@@ -1,0 +1,118 @@
+Imports Xunit
+
+''' <summary>
+''' The property window's financial dialogs as a user works in them (issues 36 and 43): what they list, what is
+''' typed into their lists, and the dialogs they open in turn.
+''' </summary>
+Public Class PropertyDialogTests
+
+    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Return EventHandlerTests.Member(owner, name)
+    End Function
+
+    ' A cell of a list typed into as a user does (the cell made current, its edit written), by the column's key.
+    Private Shared Sub TypeInto(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String)
+        Dim view As DataGridView = CType(list, Control).Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view(column, row)
+        view(column, row).Value = text
+    End Sub
+
+    ' The rows a list shows on the screen.
+    Private Shared Function Shown(ByVal list As Object) As Integer
+        Return CType(list, Control).Controls.OfType(Of DataGridView)().Single().RowCount
+    End Function
+
+    ' Save in a dialog; a Save that fails leaves the dialog open, which is then ended so that the test reports it.
+    Private Shared Sub Save(ByVal dialog As Form)
+        Try
+            EventHandlerTests.Click(dialog, "cmdSave")
+        Finally
+            If Not dialog.IsDisposed Then dialog.Dispose()
+        End Try
+    End Sub
+
+    ' The window of a property, as the folders open it.
+    Private Shared Function PropertyWindow(ByVal uc As Integer) As PropertyForm
+        PropertyForm.OpenForm(uc)
+        Return Application.OpenForms.OfType(Of PropertyForm)().Single(Function(x) x.UniqueCode = uc)
+    End Function
+
+    ' The expense, rent roll and reserve dialogs list their rows (the blank row the expenses keep, the new-unit row)
+    ' after their columns are set up; an expense typed into the blank row and a unit typed into the new-unit row are
+    ' kept with their totals; the reserves of $2 a sq ft on the property's 1,850 sq ft and $1,500 save as 5,200 (the caller's box
+    ' was given the text "$5,200"); all of it is back when the property is opened again.
+    <Fact>
+    Public Sub TheFinancialDialogsShowTheirRowsAndKeepWhatIsTyped()
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Dialog test " & New Random().Next(100000, 999999)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim seen As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(ExpenseForm), Sub(f)
+                                       Dim list As Object = Member(f, "gexExpenses")
+                                       seen.Add("expenses shown " & Shown(list))
+                                       TypeInto(list, 0, CStr(Now.Year), "3000")
+                                       seen.Add(Member(f, "lblExpensesCount").Text & " " & Member(f, "txtTotalCurrentExpenses").Text)
+                                       Save(f)
+                                   End Sub},
+            {GetType(RentRollForm), Sub(f)
+                                        Dim list As Object = Member(f, "gexRentRoll")
+                                        seen.Add("units shown " & Shown(list))
+                                        list.Focus()
+                                        TypeInto(list, 0, "Unit No", "1A")
+                                        TypeInto(list, 0, "Unit Type", "Apartment")
+                                        TypeInto(list, 0, "Monthly Rent", "1200")
+                                        CType(Member(f, "cmdSave"), Control).Focus()
+                                        seen.Add(Member(f, "lblRentRollCount").Text & " " & Member(f, "txtTotalRentRoll").Text)
+                                        Save(f)
+                                    End Sub},
+            {GetType(ReplacementReservesForm), Sub(f)
+                                                   For Each box As String() In {({"optTIDollarsPerSqFt", "txtTIDollarsPerSqFt", "2"}), ({"optLCWholeDollars", "txtLCWholeDollars", "1500"})}
+                                                       Member(f, box(0)).Checked = True
+                                                       Member(f, box(1)).Focus()
+                                                       Member(f, box(1)).Text = box(2)
+                                                   Next
+                                                   seen.Add("reserves " & Member(f, "txtTotalRR").Text)
+                                                   Save(f)
+                                               End Sub}}
+        Dim openings As New Dictionary(Of String, Action) From {
+            {"the dialogs", Sub()
+                                Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                                Member(window, "txtNumSqFt").Text = "1850"
+                                For Each button As String In {"cmdExpenses", "cmdRentRoll", "cmdReplacementReserves"}
+                                    EventHandlerTests.Click(window, button)
+                                Next
+                                EventHandlerTests.Click(window, "cmdSave")
+                            End Sub},
+            {"the property again", Sub()
+                                       Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                                       seen.Add(String.Join(" ", {"txtTotalCurrentExpenses", "txtTotalRentRoll", "txtReplacementReserve"}.Select(Function(box) Member(window, box).Text)))
+                                   End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"expenses shown 2", "1 Expense Entry(ies) $3,000", "units shown 1", "1 Unit(s) $14,400.00", "reserves $5,200", "$3,000 $14,400 $5,200"}, seen)
+    End Sub
+
+    ' Cancel in the rent roll's import dialog, which ends it by Dispose alone, leaves the rent roll usable.
+    <Fact>
+    Public Sub CancelInTheRentRollImportLeavesTheRentRollUsable()
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Import test " & New Random().Next(100000, 999999)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim usable As New List(Of Boolean)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(RentRollForm), Sub(f)
+                                        f.BeginInvoke(New Action(Sub() EventHandlerTests.Click(Application.OpenForms.OfType(Of RentRollImportForm)().Single(), "cmdExit")))
+                                        EventHandlerTests.Click(f, "cmdImportFromExcel")
+                                        usable.Add(f.Enabled)
+                                        EventHandlerTests.Click(f, "cmdExit")
+                                    End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"the rent roll", Sub() EventHandlerTests.Click(PropertyWindow(CInt(p.PropertyUC)), "cmdRentRoll")}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({True}, usable)
+    End Sub
+
+End Class
