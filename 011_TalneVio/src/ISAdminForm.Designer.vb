@@ -39,6 +39,7 @@
         Me.cmdCompanyDocs1 = New Janus.Windows.UI.CommandBars.UICommand("cmdCompanyDocs")
         Me.cmdDocumentTemplates1 = New Janus.Windows.UI.CommandBars.UICommand("cmdDocumentTemplates")
         Me.cmdEmailTemplates1 = New Janus.Windows.UI.CommandBars.UICommand("cmdEmailTemplates")
+        Me.cmdActionPlanTemplates1 = New Janus.Windows.UI.CommandBars.UICommand("cmdActionPlanTemplates")
         Me.cmdHelp = New Janus.Windows.UI.CommandBars.UICommand("cmdHelp")
         Me.cmdSRHelp1 = New Janus.Windows.UI.CommandBars.UICommand("cmdSRHelp")
         Me.cmdAbout1 = New Janus.Windows.UI.CommandBars.UICommand("cmdAbout")
@@ -151,7 +152,7 @@
         '
         'cmdTools
         '
-        Me.cmdTools.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdChangePassword1, Me.Separator4, Me.cmdAdminOptions1, Me.cmdUserAccounts1, Me.cmdSecurity1, Me.Separator3, Me.cmdCompanyDocs1, Me.cmdDocumentTemplates1, Me.cmdEmailTemplates1})
+        Me.cmdTools.Commands.AddRange(New Janus.Windows.UI.CommandBars.UICommand() {Me.cmdChangePassword1, Me.Separator4, Me.cmdAdminOptions1, Me.cmdUserAccounts1, Me.cmdSecurity1, Me.Separator3, Me.cmdCompanyDocs1, Me.cmdDocumentTemplates1, Me.cmdEmailTemplates1, Me.cmdActionPlanTemplates1})
         Me.cmdTools.Key = "cmdTools"
         Me.cmdTools.Name = "cmdTools"
         Me.cmdTools.Text = "&Tools"
@@ -202,6 +203,11 @@
         '
         Me.cmdEmailTemplates1.Key = "cmdEmailTemplates"
         Me.cmdEmailTemplates1.Name = "cmdEmailTemplates1"
+        '
+        'cmdActionPlanTemplates1
+        '
+        Me.cmdActionPlanTemplates1.Key = "cmdActionPlanTemplates"
+        Me.cmdActionPlanTemplates1.Name = "cmdActionPlanTemplates1"
         '
         'cmdHelp
         '
@@ -437,5 +443,6 @@
     Friend WithEvents cmdEmailTemplates As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents cmdEmailTemplates1 As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents cmdActionPlanTemplates As Janus.Windows.UI.CommandBars.UICommand
+    Friend WithEvents cmdActionPlanTemplates1 As Janus.Windows.UI.CommandBars.UICommand
 #End Region
 End Class

@@ -76,6 +76,10 @@ Partial Public Class ISAdminForm
             Case cmdEmailTemplates.Key
                 OpenEmailTemplates()
 
+            Case cmdActionPlanTemplates.Key
+                Dim team As String = MainForm.TemplateTeam("action plan")
+                If team IsNot Nothing Then frmAdminActionTypes.OpenForm(team)
+
             Case cmdCompanyDocs.Key
                 DocumentCompanyMainForm.OpenForm()
 

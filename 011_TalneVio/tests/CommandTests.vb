@@ -270,6 +270,26 @@ Public Class CommandTests
         Assert.Equal("Import" & user & ", Ivy", TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookFileAs FROM tblAddressBook WHERE ABookLastName = 'Import" & user & "'", False).Rows(0)(0))
     End Sub
 
+    ' View: the current folder's views are listed and the one chosen is shown and kept as the folder's view; Show
+    ' Fields opens on the view's grid; Show Unapproved Deals and Properties turns the main window's choice on.
+    <Fact>
+    Public Sub ViewMenuShowsTheChosenViewAndTheUnapprovedDeals()
+        LogInWithRights(True)
+        Dim main As MainForm = TalneVioApp.MainForm
+        main.CurrentFolder = TalneVioApp.RootFolder.ContactsFolder
+        Dim views As ToolStripDropDownItem = CType(MenuItem("&View", "Current View"), ToolStripDropDownItem)
+        Assert.Equal({"Contacts", "List View", "Address Cards"}, views.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Address Cards", Sub() MenuItem("&View", "Current View", "Address Cards").PerformClick()},
+            {"Show Fields", Sub() MenuItem("&View", "Show Fields").PerformClick()},
+            {"Show Unapproved", Sub() MenuItem("&View", "Show Unapproved Deals and Properties").PerformClick()}})
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal("AddressCards", main.CurrentFolder.CurrentView.LayoutName)
+        Assert.Equal("AddressCards", CType(main.CurrentContentView, GridEXView).GridEX.CurrentLayout.Key)
+        Assert.True(CType(MenuItem("&View", "Current View", "Address Cards"), ToolStripMenuItem).Checked)
+        Assert.True(main.showUnapproved)
+    End Sub
+
     ' The main window's New follows the current folder: shown disabled for the calculators, and for
     ' the contacts its click opens a new contact.
     <Fact>
