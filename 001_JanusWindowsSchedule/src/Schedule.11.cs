@@ -1477,6 +1477,14 @@ namespace Janus.Windows.Schedule
 						app.SetIndex(index);
 
 						this.recurrenceAppointments.Remove(app);
+						// A bound appointment's row leaves the list with it (the rows after it move up).
+						if (this.allAppointments.Contains(app))
+						{
+							index = app.dataRowIndex;
+							this.RemoveFromDataSource(app);
+							app.dataRowIndex = index;
+							this.allAppointments.Detach(app);
+						}
 					}
 					else
 					{

@@ -221,6 +221,9 @@ namespace Janus.Windows.Schedule
 		}
 		protected internal override void OnVerticalScroll(ScrollEventType eventType)
 		{
+			// The plain rendering scrolls its time rows as the bar's value changes.
+			if (this.UsesSimpleView())
+				return;
 			if (this.view != ScheduleView.DayView)
 			{
 				if (!this.x()) return;
@@ -325,6 +328,12 @@ namespace Janus.Windows.Schedule
 
 		protected override void OnScrollBarScroll(int scrollCode)
 		{
+			if (this.UsesSimpleView())
+			{
+				if (scrollCode == 0 || scrollCode == 1)
+					this.SimpleScroll();
+				return;
+			}
 			// While x() is false, the scroll bars are pushed back to their stored positions and
 			// the content stays where it is.
 			if (!this.x())

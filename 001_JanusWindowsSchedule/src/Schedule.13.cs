@@ -573,7 +573,8 @@ namespace Janus.Windows.Schedule
 			
 			foreach(ScheduleAppointment sa in appointments)
 			{
-				if(!sa.HasReminder())
+				// A reminder already shown is not due again until its appointment changes.
+				if(!sa.HasReminder() || !sa.Reminder.IsActive())
 					continue;
 
 				ScheduleAppointment sa2 = sa;
@@ -632,35 +633,30 @@ namespace Janus.Windows.Schedule
 			reminderTimer.Stop();
 			
 			// CheckNextReminder below replaces reminderAppointment, so the appointment that fired
-			// is kept here to mark it fired afterwards.
+			// is kept here for the Reminder event.
 			ScheduleAppointment saReminderOwner = reminderAppointment;
 			timerStoppedAt = DateTime.Now;
 
 			// Occurrences keep the fired flag on their master's reminder, so the flag is set there
-			// when a master with a reminder exists.
+			// when a master with a reminder exists. It is set before the rescan below, which would
+			// otherwise find the same reminder due again.
 			if(reminderAppointment.MasterAppointment != null
 				&& reminderAppointment.MasterAppointment.Reminder != null)
 			{
-				reminderAppointment.MasterAppointment.Reminder.SetFired(false);
+				reminderAppointment.MasterAppointment.Reminder.SetFired(true);
 			}
 			else
-				reminderAppointment.Reminder.SetFired(false);
+				reminderAppointment.Reminder.SetFired(true);
 
 			// Resetting to MaxValue lets the rescan below arm any reminder, however late, since
 			// StartReminderInternal only accepts times earlier than nextReminderTime.
 			nextReminderTime = DateTime.MaxValue;
+			reminderAppointment = null;
 
-
-			AppointmentEventArgs ev = new AppointmentEventArgs(reminderAppointment);
+			AppointmentEventArgs ev = new AppointmentEventArgs(saReminderOwner);
 			OnReminder(ev);
 
-
 			CheckNextReminder();
-
-			if (saReminderOwner.MasterAppointment != null)
-				saReminderOwner.MasterAppointment.Reminder.SetFired(true);
-			else
-				saReminderOwner.Reminder.SetFired(true);
 		}
 
 		internal void TriggerReminder(ScheduleAppointment sa)
@@ -668,7 +664,8 @@ namespace Janus.Windows.Schedule
 			if (reminderTimer == null)
 				return;
 				
-			sa.Reminder.SetFired(true);
+			// The changed reminder is due (again) at its new time.
+			sa.Reminder.SetFired(false);
 
 			// The appointment being changed is the one already armed, and its time may have moved
 			// later, so the pending reminder is dropped and every appointment is rescanned.
@@ -1508,6 +1505,14 @@ namespace Janus.Windows.Schedule
 		{
 			if (suspendAppointmentEvents || !raiseAppointmentEvents)
 				return;
+
+			// A bound appointment stands for its row: the row's member fields take its values.
+			if (sa.recurrenceState != RecurrenceState.Occurrence && sa.DataRow != null && AutoSaveOnPropertyChange(change))
+			{
+				AddEditingAppointment(sa);
+				UpdateRecurrenceInDataSource(sa);
+				UpdateSettingsInDataSource(sa);
+			}
 
 			AppointmentChangeEventArgs e = new AppointmentChangeEventArgs(sa, change);
 			OnAppointmentChanged(e);

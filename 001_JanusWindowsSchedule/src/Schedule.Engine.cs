@@ -419,7 +419,8 @@ namespace Janus.Windows.Schedule
 
 		private void ObjectDirty() { this.objectDirtyLevel++; }
 		private void ObjectDirtyEnd() { if (this.objectDirtyLevel > 0) this.objectDirtyLevel--; }
-		private DataTable GetTable() { return this.autoTable; }
+		/// The table the appointments' rows are kept in: the bound list's, or the Schedule's own.
+		private DataTable GetTable() { DataView view = this.listManager == null ? null : this.listManager.List as DataView; return view != null ? view.Table : this.autoTable; }
 		private void SetCurrencyManager(CurrencyManager cm, BindingMemberInfo member, bool force) { this.currencyManager = cm; }
 		private string GetVisibilityMember() { return ""; }
 
@@ -430,8 +431,26 @@ namespace Janus.Windows.Schedule
 		private void ShowDropDown(Rectangle bounds, bool focus) { }
 
 
-		/// Accepts an appointment into the collection: it gets this Schedule.
-		internal bool w(ScheduleAppointment app) { return app != null; }
+		/// Accepts an appointment into the collection: it gets this Schedule. On a bound Schedule an
+		/// appointment added in code (no row of the list behind it; occurrences are not stored) gets a
+		/// new row of the list, written from it, and stands for that row as the rows read from the list do.
+		internal bool w(ScheduleAppointment app)
+		{
+			if (app == null) return false;
+			if (this.listManager != null && app.recurrenceState != RecurrenceState.Occurrence && app.DataRow == null)
+			{
+				this.AddToDataSource(app);
+				if (app.dataRow != null)
+				{
+					this.handleListChange = false;
+					this.listManager.EndCurrentEdit();
+					this.handleListChange = true;
+					app.dataRowIndex = this.listManager.List.IndexOf(app.dataRow);
+					this.allAppointments.AddWithoutValidation(app);
+				}
+			}
+			return true;
+		}
 
 		/// Whether binding goes through the Schedule's own table (CreateAutoTable). The appointments
 		/// added in code are not written to that table, so a reload from it would drop them; the

@@ -76,14 +76,21 @@ namespace Janus.Windows.Schedule
 			return this.GetValue(appointment, field);
 		}
 
-		/// <summary>Writes a field's value to the list item an appointment is bound to.</summary>
+		/// <summary>
+		/// Writes a field's value to the list item an appointment is bound to. The write is the
+		/// Schedule's own, so the item's change notice does not read the item back into the appointment.
+		/// </summary>
 		internal void SetValue(ScheduleAppointment appointment, ScheduleField field, object value)
 		{
 			if (field == null || appointment.DataRow == null)
 				return;
 			PropertyDescriptor descriptor = field.GetPropertyDescriptor();
 			if (descriptor != null && !descriptor.IsReadOnly)
+			{
+				this.handleListChange = false;
 				descriptor.SetValue(appointment.DataRow, value);
+				this.handleListChange = true;
+			}
 		}
 
 		internal void SetValue(ScheduleAppointment appointment, int fieldIndex, object value)
@@ -173,21 +180,6 @@ namespace Janus.Windows.Schedule
 		{
 			if (appointment != null && this.appointments.Contains(appointment))
 				this.appointments.Remove(appointment);
-			this.NotifyAppointmentsChanged();
-		}
-
-		/// <summary>
-		/// Deleting an occurrence or an exception keeps the series: the date gets a deleted
-		/// exception, so no occurrence is made for it any more.
-		/// </summary>
-		internal void DeleteOccurrence(ScheduleAppointment appointment)
-		{
-			if (appointment.recurrenceState == RecurrenceState.Occurrence && !appointment.CreateException())
-				return;
-			if (appointment.Exception != null)
-				appointment.Exception.deleted = true;
-			if (this.selectedAppointments.Contains(appointment))
-				this.selectedAppointments.Remove(appointment);
 			this.NotifyAppointmentsChanged();
 		}
 

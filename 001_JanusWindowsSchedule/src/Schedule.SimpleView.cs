@@ -26,6 +26,9 @@ namespace Janus.Windows.Schedule
 				return result;
 			foreach (ScheduleAppointment a in this.appointments)
 			{
+				// An exception (an occurrence kept on its own row) shows among its master's occurrences.
+				if (a.RecurrenceState == RecurrenceState.Exception)
+					continue;
 				if (a.RecurrencePattern != null && a.RecurrencePattern.MasterAppointment == a)
 				{
 					ScheduleAppointment[] occurrences = a.RecurrencePattern.GetOccurrences(new DateRange(start, end));
@@ -122,9 +125,39 @@ namespace Janus.Windows.Schedule
 			if (area.Width < 20 || area.Height < 20)
 				return;
 			if (this.view == ScheduleView.MonthView)
+			{
+				this.AllowVerticalScrollbar = false;
 				this.PaintSimpleMonth(g, area);
+			}
 			else
-				this.PaintSimpleDays(g, area, this.SimpleFirstDay(), this.SimpleDayCount());
+				this.PaintSimpleDays(g, area, this.SimpleFirstDay(), this.SimpleDayCount(), this.SimpleFirstRow(area));
+		}
+
+		// The first time row the day, work-week and week views show (-1: the first working hour).
+		private int simpleFirstRow = -1;
+
+		/// The first time row shown in an area of the screen: the scroll bar runs through the rows
+		/// of the day, and starts at the first working hour.
+		private int SimpleFirstRow(Rectangle area)
+		{
+			int slotMinutes = Math.Max(5, this.minuteInterval);
+			int dayRows = 24 * 60 / slotMinutes;
+			int rows = Math.Max(1, (area.Height - (this.Font.Height + 8)) / Math.Max(this.Font.Height + 4, 18));
+			if (this.simpleFirstRow < 0)
+				this.simpleFirstRow = (int)this.workingHourStart.TotalMinutes / slotMinutes;
+			this.simpleFirstRow = Math.Max(0, Math.Min(this.simpleFirstRow, dayRows - rows));
+			this.AllowVerticalScrollbar = rows < dayRows;
+			this.SetVScrollValues(0, dayRows - 1, Math.Min(rows, dayRows), this.simpleFirstRow);
+			return this.simpleFirstRow;
+		}
+
+		/// The vertical scroll bar of the plain rendering moved: the time rows follow it.
+		private void SimpleScroll()
+		{
+			if (this.view == ScheduleView.MonthView || this.simpleFirstRow == this.verticalScroll.Value)
+				return;
+			this.simpleFirstRow = this.verticalScroll.Value;
+			this.Invalidate();
 		}
 
 		/// The first day the day, work-week or week view shows, and how many days it shows.
@@ -150,24 +183,21 @@ namespace Janus.Windows.Schedule
 			if (this.view == ScheduleView.MonthView)
 				this.PaintSimpleMonth(g, area);
 			else
-				this.PaintSimpleDays(g, area, first, days);
+				this.PaintSimpleDays(g, area, first, days, (int)this.workingHourStart.TotalMinutes / Math.Max(5, this.minuteInterval));
 			this.simpleBoxes = boxes;
 			this.simpleCells = cells;
 		}
 
-		private void PaintSimpleDays(Graphics g, Rectangle area, DateTime first, int days)
+		/// The days as time rows from firstRow on, as many as fit and the day holds.
+		private void PaintSimpleDays(Graphics g, Rectangle area, DateTime first, int days, int firstRow)
 		{
 			Font font = this.Font;
 			int header = font.Height + 8;
 			int navigator = 50;
 			int rowHeight = Math.Max(font.Height + 4, 18);
 			int slotMinutes = Math.Max(5, this.minuteInterval);
-			int firstRow = Math.Max(0, this.dayStartHour * 60 / slotMinutes);
-			int rows = Math.Max(1, (area.Height - header) / rowHeight);
+			int rows = Math.Max(1, Math.Min((area.Height - header) / rowHeight, 24 * 60 / slotMinutes - firstRow));
 			DateTime firstTime = first.Date.AddMinutes(firstRow * slotMinutes);
-			// Day view opens at the working morning when nothing earlier was asked for.
-			if (this.dayStartHour == 0)
-				firstTime = first.Date.AddHours(8);
 			int columnWidth = Math.Max(10, (area.Width - navigator) / days);
 
 			using (Pen grid = new Pen(SystemColors.ControlLight))

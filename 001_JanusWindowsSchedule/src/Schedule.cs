@@ -520,19 +520,23 @@ namespace Janus.Windows.Schedule
 				}
 				if (StartTimeMember != "")
 				{
-					info.AddValue("ScheduleStartTimeMember", StartTimeMember);
+					info.AddValue("StartTimeMember", StartTimeMember);
 				}
 				if (EndTimeMember != "")
 				{
-					info.AddValue("ScheduleEndTimeMember", EndTimeMember);
+					info.AddValue("EndTimeMember", EndTimeMember);
 				}
 				if (TextMember != "")
 				{
-					info.AddValue("ScheduleTextMember", TextMember);
+					info.AddValue("TextMember", TextMember);
 				}
 				if (OwnerMember != "")
 				{
-					info.AddValue("ScheduleOwnerMember", OwnerMember);
+					info.AddValue("OwnerMember", OwnerMember);
+				}
+				if (multiOwner)
+				{
+					info.AddValue("ShowMultiOwnerList", multiOwner);
 				}
 				if (storedFiltersModified)
 				{

@@ -1889,7 +1889,7 @@ namespace Janus.Windows.Schedule
 			if (this.recurrenceState == RecurrenceState.Exception || this.RecurrenceState == RecurrenceState.Occurrence)
 			{
 				if (this.Schedule != null)
-					this.Schedule.DeleteOccurrence(this);
+					this.Schedule.RemoveRecurrentAppointment(this);
 
 				return;
 			}

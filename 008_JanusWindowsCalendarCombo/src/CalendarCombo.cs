@@ -1380,7 +1380,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				return true;
 			}
-			if(a=="T")
+			if(a=="t")
 			{
 				return true;
 			}

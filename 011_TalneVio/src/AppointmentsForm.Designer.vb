@@ -421,6 +421,7 @@ Partial Class AppointmentsForm
         '
         Me.jsccEndTime.CustomFormat = "h:mm tt"
         Me.jsccEndTime.DateFormat = Janus.Windows.CalendarCombo.DateFormat.Custom
+        Me.jsccEndTime.EditStyle = Janus.Windows.CalendarCombo.EditStyle.Free
         Me.jsccEndTime.DropDownCalendar.FirstMonth = New Date(2006, 8, 1, 0, 0, 0, 0)
         Me.jsccEndTime.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
         Me.jsccEndTime.DropDownCalendar.Name = ""
@@ -440,6 +441,7 @@ Partial Class AppointmentsForm
         '
         Me.jsccStartTime.CustomFormat = "h:mm tt"
         Me.jsccStartTime.DateFormat = Janus.Windows.CalendarCombo.DateFormat.Custom
+        Me.jsccStartTime.EditStyle = Janus.Windows.CalendarCombo.EditStyle.Free
         Me.jsccStartTime.DropDownCalendar.FirstMonth = New Date(2006, 8, 1, 0, 0, 0, 0)
         Me.jsccStartTime.DropDownCalendar.Location = New System.Drawing.Point(15, 35)
         Me.jsccStartTime.DropDownCalendar.Name = ""

@@ -108,6 +108,15 @@ Public Class AppointmentsView
 
     End Sub
 
+    ''' <summary>
+    ''' Open (and a double-click on an appointment) shows the selected appointment in its window.
+    ''' </summary>
+    Public Overrides Sub Edit()
+        Dim appointment As ScheduleAppointment = CType(CurrentItem, ScheduleAppointment)
+        If appointment Is Nothing Then Exit Sub
+        Call CreateNewAppointment(appointment.StartTime, appointment.Duration, appointment, False, True)
+    End Sub
+
     Private Sub Schedule_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles Schedule.DoubleClick
         Dim oldDate As Date
         Dim oldTime, duration As TimeSpan

@@ -132,6 +132,7 @@ Partial Class ScheduleView
         'ScheduleView
         '
         Me.Controls.Add(Me.Schedule)
+        Me.Controls.Add(Me.TopRebar1)
         Me.Name = "ScheduleView"
         Me.Size = New System.Drawing.Size(576, 592)
         CType(Me.Schedule, System.ComponentModel.ISupportInitialize).EndInit()

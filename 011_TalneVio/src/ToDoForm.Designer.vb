@@ -472,6 +472,7 @@ Partial Class ToDoForm
         '
         Me.jsccReminderTime.CustomFormat = "h:mm tt"
         Me.jsccReminderTime.DateFormat = Janus.Windows.CalendarCombo.DateFormat.Custom
+        Me.jsccReminderTime.EditStyle = Janus.Windows.CalendarCombo.EditStyle.Free
         '
         'jsccReminderTime.DropDownCalendar
         '
