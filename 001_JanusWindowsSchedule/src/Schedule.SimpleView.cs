@@ -120,33 +120,32 @@ namespace Janus.Windows.Schedule
 		{
 			this.simpleBoxes.Clear();
 			this.simpleCells.Clear();
+			// The scroll bar is shown or hidden first, as the area left beside it is drawn.
+			int firstRow = this.SimpleFirstRow(this.ClientRectangle.Height);
 			Rectangle area = this.ClientRectangle;
 			g.FillRectangle(SystemBrushes.Window, area);
 			if (area.Width < 20 || area.Height < 20)
 				return;
 			if (this.view == ScheduleView.MonthView)
-			{
-				this.AllowVerticalScrollbar = false;
 				this.PaintSimpleMonth(g, area);
-			}
 			else
-				this.PaintSimpleDays(g, area, this.SimpleFirstDay(), this.SimpleDayCount(), this.SimpleFirstRow(area));
+				this.PaintSimpleDays(g, area, this.SimpleFirstDay(), this.SimpleDayCount(), firstRow);
 		}
 
 		// The first time row the day, work-week and week views show (-1: the first working hour).
 		private int simpleFirstRow = -1;
 
-		/// The first time row shown in an area of the screen: the scroll bar runs through the rows
-		/// of the day, and starts at the first working hour.
-		private int SimpleFirstRow(Rectangle area)
+		/// The first time row shown in a height of the screen: the scroll bar runs through the rows
+		/// of the day, and starts at the first working hour (the month view has none).
+		private int SimpleFirstRow(int height)
 		{
 			int slotMinutes = Math.Max(5, this.minuteInterval);
 			int dayRows = 24 * 60 / slotMinutes;
-			int rows = Math.Max(1, (area.Height - (this.Font.Height + 8)) / Math.Max(this.Font.Height + 4, 18));
+			int rows = Math.Max(1, (height - (this.Font.Height + 8)) / Math.Max(this.Font.Height + 4, 18));
 			if (this.simpleFirstRow < 0)
 				this.simpleFirstRow = (int)this.workingHourStart.TotalMinutes / slotMinutes;
 			this.simpleFirstRow = Math.Max(0, Math.Min(this.simpleFirstRow, dayRows - rows));
-			this.AllowVerticalScrollbar = rows < dayRows;
+			this.AllowVerticalScrollbar = rows < dayRows && this.view != ScheduleView.MonthView;
 			this.SetVScrollValues(0, dayRows - 1, Math.Min(rows, dayRows), this.simpleFirstRow);
 			return this.simpleFirstRow;
 		}

@@ -1451,6 +1451,9 @@ namespace Janus.Windows.Schedule
 
 				this.startTime = start;
 				this.endTime = end;
+				// A series starts at its master's time of day.
+				if (this.recurrenceState == RecurrenceState.Master && this.recurrencePattern != null)
+					this.recurrencePattern.StartTime = start.TimeOfDay;
 
 				if (this.Schedule != null)
 				{
