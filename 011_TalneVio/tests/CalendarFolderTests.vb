@@ -42,6 +42,9 @@ Public Class CalendarFolderTests
             Assert.Equal(shown.Value, view.Schedule.View)
             Assert.True(button.Checked)
         Next
+        ' the main window, painted, is disposed with the view it shows (a painted control left to the finalizer under
+        ' Mono can end the run)
+        TalneVioApp.MainForm.Dispose()
     End Sub
 
     ' The Calendar folder as the main window opens it, after a login.
@@ -63,27 +66,15 @@ Public Class CalendarFolderTests
         End Using
     End Function
 
-    ' A new appointment saved in its window (New of the folder, Save and Close) with a popup reminder stands for a
-    ' row of the calendar: it keeps its code and reminder, and deleting it marks the stored appointment deleted.
-    <Fact>
-    Public Sub ANewAppointmentIsKeptWithItsReminderAndDeletedByItsCode()
-        Dim userID As String = Nothing
-        Dim view As AppointmentsView = OpenCalendar(userID)
-        Dim subject As String = "New test " & Guid.NewGuid.ToString("N")
+    ' A new appointment saved from its window (the folder's New, at the next full hour), with what else is set on it.
+    Private Shared Function SaveNew(ByVal view As AppointmentsView, ByVal subject As String, Optional ByVal more As Action(Of AppointmentsForm) = Nothing) As Janus.Windows.Schedule.ScheduleAppointment
         TalneVioApp.MainForm.CurrentFolder.AddNew()
         Dim f As AppointmentsForm = Application.OpenForms.OfType(Of AppointmentsForm)().Single()
         EventHandlerTests.Member(f, "txtSubject").Text = subject
-        CType(EventHandlerTests.Member(f, "chkPopupReminder"), CheckBox).Checked = True
+        If more IsNot Nothing Then more(f)
         CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Save and Close").PerformClick()
-        Dim saved As Janus.Windows.Schedule.ScheduleAppointment = view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Single(Function(a) a.Text = subject)
-        Dim code As Integer = CInt(saved.GetValue("AppointmentsUC"))
-        Assert.NotEqual(0, code)
-        Assert.Contains("Enabled", CStr(Stored(code, "AppointmentLayout")))
-        view.Schedule.SelectedAppointments.Add(saved)
-        Assert.True(view.Delete())
-        Assert.True(CBool(Stored(code, "Deleted")))
-        Assert.DoesNotContain(subject, view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Select(Function(a) a.Text))
-    End Sub
+        Return view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Single(Function(a) a.Text = subject)
+    End Function
 
     ' Runs what opens a dialog of type T, with the dialog answered by answer (posted, as a user's click) once shown.
     Private Shared Sub Answering(Of T As Form)(ByVal answer As Action(Of T), ByVal run As Action)
@@ -99,21 +90,36 @@ Public Class CalendarFolderTests
             run()
         Finally
             timer.Dispose()
+            For Each dialog As Form In answered
+                dialog.Dispose()
+            Next
         End Try
     End Sub
 
-    ' A new appointment saved from its window (the folder's New, at the next full hour), with what else is set on it.
-    Private Shared Function SaveNew(ByVal view As AppointmentsView, ByVal subject As String, Optional ByVal more As Action(Of AppointmentsForm) = Nothing) As Janus.Windows.Schedule.ScheduleAppointment
-        TalneVioApp.MainForm.CurrentFolder.AddNew()
-        Dim f As AppointmentsForm = Application.OpenForms.OfType(Of AppointmentsForm)().Single()
-        EventHandlerTests.Member(f, "txtSubject").Text = subject
-        If more IsNot Nothing Then more(f)
-        CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Save and Close").PerformClick()
-        Return view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Single(Function(a) a.Text = subject)
-    End Function
+    ' A new appointment saved in its window (New of the folder, Save and Close) with a popup reminder stands for a
+    ' row of the calendar: it keeps its code and reminder, and deleting it marks the stored appointment deleted.
+    <Fact>
+    Public Sub ANewAppointmentIsKeptWithItsReminderAndDeletedByItsCode()
+        Dim userID As String = Nothing
+        Dim view As AppointmentsView = OpenCalendar(userID)
+        Dim subject As String = "New test " & Guid.NewGuid.ToString("N")
+        ' tomorrow, so that its reminder does not come due during the run
+        Dim saved As Janus.Windows.Schedule.ScheduleAppointment = SaveNew(view, subject, Sub(f)
+                                                                                             CType(EventHandlerTests.Member(f, "jsccStartDate"), Janus.Windows.CalendarCombo.CalendarCombo).Value = Date.Today.AddDays(1)
+                                                                                             CType(EventHandlerTests.Member(f, "chkPopupReminder"), CheckBox).Checked = True
+                                                                                         End Sub)
+        Dim code As Integer = CInt(saved.GetValue("AppointmentsUC"))
+        Assert.NotEqual(0, code)
+        Assert.Contains("Enabled", CStr(Stored(code, "AppointmentLayout")))
+        view.Schedule.SelectedAppointments.Add(saved)
+        Assert.True(view.Delete())
+        Assert.True(CBool(Stored(code, "Deleted")))
+        Assert.DoesNotContain(subject, view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Select(Function(a) a.Text))
+    End Sub
 
-    ' A weekly series made in the appointment window (Recurrence..., OK): deleting its second occurrence asks whether
-    ' to delete the occurrence or the series; the occurrence is deleted, and after a restart the series shows without it.
+    ' A weekly series made in the appointment window (a time typed, Recurrence..., OK) recurs at its time; deleting its
+    ' second occurrence asks whether to delete the occurrence or the series; the occurrence is deleted, and after a
+    ' reload the series shows without it.
     <Fact>
     Public Sub AnOccurrenceOfAWeeklySeriesIsDeletedThroughTheOptionDialog()
         Dim userID As String = Nothing
@@ -121,7 +127,10 @@ Public Class CalendarFolderTests
         Dim subject As String = "Series test " & Guid.NewGuid.ToString("N")
         Dim series As Janus.Windows.Schedule.ScheduleAppointment = Nothing
         Answering(Of RecurrenceForm)(Sub(r) EventHandlerTests.Click(r, "cmdOK"),
-            Sub() series = SaveNew(view, subject, Sub(f) CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Recurrence...").PerformClick()))
+            Sub() series = SaveNew(view, subject, Sub(f)
+                                                      CType(EventHandlerTests.Member(f, "jsccStartTime"), Janus.Windows.CalendarCombo.CalendarCombo).TextBox.Text = "4:30 AM"
+                                                      CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Recurrence...").PerformClick()
+                                                  End Sub))
         Dim start As Date = series.StartTime
         Assert.Equal(Janus.Windows.Schedule.RecurrenceState.Master, series.RecurrenceState)
 
@@ -137,6 +146,7 @@ Public Class CalendarFolderTests
         Dim master As Janus.Windows.Schedule.ScheduleAppointment = view.Schedule.Appointments.Cast(Of Janus.Windows.Schedule.ScheduleAppointment).Single(Function(a) a.Text = subject AndAlso a.RecurrenceState = Janus.Windows.Schedule.RecurrenceState.Master)
         Dim shown As Func(Of Date, Integer) = Function(day) If(master.RecurrencePattern.GetOccurrence(day), {}).Length
         Assert.Equal({1, 0, 1}, {shown(start), shown(start.AddDays(7)), shown(start.AddDays(14))})
+        Assert.Equal(New TimeSpan(4, 30, 0), master.RecurrencePattern.GetOccurrence(start.AddDays(14))(0).StartTime.TimeOfDay)
     End Sub
 
     ' The calendar's layout is saved with the main window's settings as the folder opens; after a restart (the settings
@@ -228,6 +238,7 @@ Public Class CalendarFolderTests
         Assert.Equal(Date.Today, times().Min())
         bar.Value = bar.Maximum - bar.LargeChange + 1
         Assert.Equal(Date.Today.AddHours(23.5), times().Max())
+        TalneVioApp.MainForm.Dispose()
     End Sub
 
     ' The time boxes of the appointment and to-do windows take a typed time, shown as it is typed (AM/PM, not "tt").
