@@ -188,9 +188,10 @@ namespace Janus.Windows.Schedule.Tests
                 Application.DoEvents();
                 Assert.Equal(v, schedule.View);
                 Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
-                // The work week shows Monday 4 to Friday 8 of the date's week.
+                // The work week shows Monday 4 to Friday 8 of the date's week (its last column beside the
+                // scroll bar).
                 if (v == ScheduleView.WorkWeek)
-                    Assert.Equal(Day(8), schedule.GetDateAt(schedule.Width - 10, schedule.Height / 2));
+                    Assert.Equal(Day(8), schedule.GetDateAt(schedule.ClientRectangle.Right - 10, schedule.Height / 2));
             }
         }
 
