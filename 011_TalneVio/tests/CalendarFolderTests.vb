@@ -192,7 +192,7 @@ Public Class CalendarFolderTests
     End Sub
 
     ' An appointment saved with a popup reminder: the calendar loaded at the start (LoadCalendar) pops its reminder up
-    ' in the reminder window when it comes due.
+    ' in the reminder window when it comes due; dismissed there, it is saved off.
     <Fact>
     Public Sub AReminderComingDuePopsUpInTheReminderWindow()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -201,8 +201,9 @@ Public Class CalendarFolderTests
         Dim start As Date = Now.AddMinutes(15).AddSeconds(2)
         Dim layout As New Janus.Windows.Schedule.ScheduleAppointment(start, start.AddHours(1))
         layout.Reminder.Enabled = True
+        Dim code As Integer = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblAppointments", "AppointmentsUC"))
         Call (New SRBusinessLogic.SRBLAppointment).SaveAppointment(New ZallaLix.clsAppointment With {
-            .AppointmentsUC = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")).GetNextUniqueCode("tblAppointments", "AppointmentsUC")), .Subject = subject, .Notes = "",
+            .AppointmentsUC = code, .Subject = subject, .Notes = "",
             .StartDateTime = CStr(start), .EndDateTime = CStr(start.AddHours(1)), .WhoEntered = userID, .RelatedUsers = userID, .ReminderPopUp = True, .AppointmentLayout = layout.SettingsInfo})
 
         TalneVioApp.ab.LoadCalendar()
@@ -216,7 +217,11 @@ Public Class CalendarFolderTests
         Assert.NotNull(view.ReminderForm)
         Assert.True(view.ReminderForm.Visible)
         Assert.Contains(subject, listed())
-        view.ReminderForm.Close()
+        ' Dismiss All turns the reminders off for good (an open reminder window with rows keeps the calendar from
+        ' loading again).
+        EventHandlerTests.Click(view.ReminderForm, "cmdDismissAll")
+        Assert.Null(view.ReminderForm)
+        Assert.DoesNotContain("Enabled", CStr(Stored(code, "AppointmentLayout")))
     End Sub
 
     ' The day view shows the day from the first working hour and scrolls through it: from midnight to the last half
