@@ -99,7 +99,9 @@ Public Class CashOnCashCalculatorView
     End Sub
 
     Private Sub CalculateClosingCostPercent(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Functions.Misc.GetActiveControl(Me) IsNot txtROIClosingCostPercent Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If Functions.Misc.GetActiveControl(Me) Is txtROIClosingCostDollars Then
             Dim sResult As String
             sResult = SRBusinessLogic.SRBLFinancialCalculations.CalculateClosingCostPercent(txtROIClosingCostDollars.Value, txtROIPurchasePrice.Value)
             sResult = FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(sResult)

@@ -116,7 +116,9 @@ Partial Public Class FullCalculatorView
     End Sub
 
     Private Sub CalculateVacancyPercent(ByVal sender As Object, ByVal e As System.EventArgs)
-        If GetActiveControl(Me) Is txtVacancyPercent = False Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If GetActiveControl(Me) Is txtVacancyDollars Then
             Dim strValue As String
             strValue = SRBLFinancialCalculations.CalculateVacancyPercent(CStr(txtVacancyDollars.Value), CStr(txtRentalIncome.Value), CStr(txtOtherIncome.Value))
             strValue = GetOnlyNumbersAndDecimal(strValue)
@@ -159,7 +161,9 @@ Partial Public Class FullCalculatorView
     End Sub
 
     Private Sub CalculateManagementExpensePercent(ByVal sender As Object, ByVal e As System.EventArgs)
-        If GetActiveControl(Me) Is txtManagementExpensePercent = False Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If GetActiveControl(Me) Is txtManagementExpenseDollars Then
             Dim strValue As String
             strValue = SRBLFinancialCalculations.CalculateManagementExpensePercent(CStr(txtManagementExpenseDollars.Value), CStr(txtEffectiveGrossIncome.Value))
             strValue = GetOnlyNumbersAndDecimal(strValue)
@@ -447,7 +451,9 @@ Partial Public Class FullCalculatorView
 
 #Region " ROI Closing Cost Percent Logic "
     Private Sub CalculateClosingCostPercent(ByVal sender As Object, ByVal e As System.EventArgs)
-        If GetActiveControl(Me) Is txtROIClosingCostPercent = False Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If GetActiveControl(Me) Is txtROIClosingCostDollars Then
             Dim strValue As String
             strValue = SRBLFinancialCalculations.CalculateClosingCostPercent(CStr(txtROIClosingCostDollars.Value), CStr(txtROIPurchasePrice.Value))
             strValue = GetOnlyNumbersAndDecimal(strValue)

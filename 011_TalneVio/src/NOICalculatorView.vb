@@ -85,7 +85,9 @@ Public Class NOICalculatorView
 
     Private Sub CalculateVacancyPercent(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim str As String
-        If TalneVio.[Global].Functions.Misc.GetActiveControl(Me) Is txtVacancyPercent Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If TalneVio.[Global].Functions.Misc.GetActiveControl(Me) IsNot txtVacancyDollars Then
         Else
             str = SRBusinessLogic.SRBLFinancialCalculations.CalculateVacancyPercent(txtVacancyDollars.Value, txtRentalIncome.Value, txtOtherIncome.Value)
             str = Global.FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(str)
@@ -135,7 +137,9 @@ Public Class NOICalculatorView
 
     Private Sub CalculateManagementExpensePercent(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim str As String
-        If TalneVio.[Global].Functions.Misc.GetActiveControl(Me) Is txtManagementExpensePercent Then
+        ' The percent is worked back from the dollars only while they are typed: dollars that follow the percent (after an income
+        ' or price change) leave the percent as given, rather than turning it into the percent of their whole-dollar rounding.
+        If TalneVio.[Global].Functions.Misc.GetActiveControl(Me) IsNot txtManagementExpenseDollars Then
         Else
             str = SRBusinessLogic.SRBLFinancialCalculations.CalculateManagementExpensePercent(txtManagementExpenseDollars.Value, txtEffectiveGrossIncome.Value)
             str = Global.FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(str)

@@ -173,4 +173,30 @@ Public Class FolderJobsTests
         CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
+    ' A percent given keeps its value while an income is typed after it, digit by digit: the dollars follow the percent
+    ' (5% vacancy and 4% management of each income typed), the percent is not worked back from the whole dollars (5
+    ' became 5.02); dollars typed still give their percent.
+    <Fact>
+    Public Sub PercentsStayAsTypedWhileTheIncomeIsTyped()
+        WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        main.CurrentFolder = TalneVioApp.RootFolder.CalculatorFolder.Folders.Cast(Of ApplicationFolder).First(Function(f) f.FolderName = "NOI Calculator")
+        Dim view As CalculatorView = main.CurrentContentView
+        Dim box = Function(name As String) CType(EventHandlerTests.Member(view, name), Control)
+        For Each typed As String() In {({"txtOtherIncome", "5000"}), ({"txtVacancyPercent", "5"}), ({"txtManagementExpensePercent", "4"}), ({"txtRentalIncome", "123457"})}
+            view.ActiveControl = box(typed(0))
+            For i As Integer = 1 To typed(1).Length
+                box(typed(0)).Text = typed(1).Substring(0, i)
+            Next
+        Next
+        Dim shown = Function(names() As String) names.Select(Function(n) CDec(EventHandlerTests.Member(view, n).Value))
+        Assert.Equal({5D, 6423D, 4D, 4881D}, shown({"txtVacancyPercent", "txtVacancyDollars", "txtManagementExpensePercent", "txtManagementExpenseDollars"}))
+        ' dollars typed give the percent they are of the income
+        view.ActiveControl = box("txtVacancyDollars")
+        box("txtVacancyDollars").Text = "6000"
+        Assert.Equal({4.67D, 6000D}, shown({"txtVacancyPercent", "txtVacancyDollars"}))
+        view.ActiveControl = Nothing
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+    End Sub
+
 End Class
