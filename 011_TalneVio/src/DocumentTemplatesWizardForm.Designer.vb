@@ -4,6 +4,9 @@ Partial Class DocumentTemplatesWizardForm
 
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' As SRForm's: the wizard's buttons end it by Dispose alone, which under Mono would leave the
+        ' windows under it disabled; still shown modally, it is closed first.
+        If disposing AndAlso Me.Modal AndAlso Me.Visible Then Me.Close()
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
