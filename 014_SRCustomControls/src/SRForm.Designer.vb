@@ -7,9 +7,6 @@ Partial Class SRForm
         ' Mono: a dialog still shown modally is closed first.
         If disposing AndAlso Me.Modal AndAlso Me.Visible Then Me.Close()
         If disposing Then
-            ' A dialog ended by Dispose alone (as many windows end theirs) is closed first: under Mono only
-            ' Close ends the dialog's modal loop and gives the window under it back (issue 43).
-            If Modal AndAlso Visible Then Close()
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
