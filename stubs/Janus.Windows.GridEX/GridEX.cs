@@ -39,6 +39,17 @@ namespace Janus.Windows.GridEX
             view.CellValueNeeded += View_CellValueNeeded;
             view.CellValuePushed += View_CellValuePushed;
             view.CellBeginEdit += View_CellBeginEdit;
+            view.EditingControlShowing += (s, e) =>
+            {
+                if (!(e.Control is TextBox box)) return;
+                var col = ColumnAt(view.CurrentCell?.ColumnIndex ?? -1);
+                box.AutoCompleteMode = col != null && col.HasValueList ? AutoCompleteMode.SuggestAppend : AutoCompleteMode.None;
+                if (box.AutoCompleteMode == AutoCompleteMode.None) return;
+                var texts = new AutoCompleteStringCollection();
+                texts.AddRange(col.ValueList.Select(i => i.Text).ToArray());
+                box.AutoCompleteCustomSource = texts;
+                box.AutoCompleteSource = AutoCompleteSource.CustomSource;
+            };
             view.CellContentClick += View_CellContentClick;
             view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit); };
             view.CellFormatting += View_CellFormatting;
@@ -76,6 +87,8 @@ namespace Janus.Windows.GridEX
             {
                 OnKeyDown(e);
                 if (!e.Handled && e.KeyCode == Keys.Delete && AllowDelete == InheritableBoolean.True && !view.IsCurrentCellInEditMode) { DeleteSelected(); e.Handled = true; }
+                // Enter on the new-record row adds the record, as leaving the row or the grid does.
+                if (!e.Handled && e.KeyCode == Keys.Enter && rows.Any(r => r.pending != null)) { UpdateData(); e.Handled = true; }
             };
             view.KeyUp += (s, e) => OnKeyUp(e);
             view.KeyPress += (s, e) => { OnKeyPress(e); if (!e.Handled) IncrementalSearch(e.KeyChar); };
@@ -281,9 +294,14 @@ namespace Janus.Windows.GridEX
         }
 
         /// <summary>Shows the visible columns of the root table, in Position order.</summary>
-        internal void RebuildColumns()
+        internal void RebuildColumns() => RebuildColumns(false);
+
+        private void RebuildColumns(bool deferred)
         {
             if (suspend > 0 || rootTable == null) return;
+            // Not under an edit being committed (a value list filled again by the edit's own events): the columns are made after it.
+            if (pushing && IsHandleCreated && !deferred) { BeginInvoke(new Action(() => RebuildColumns(true))); return; }
+            if (view.IsCurrentCellInEditMode) view.EndEdit();
             syncing = true;
             try
             {
@@ -294,7 +312,8 @@ namespace Janus.Windows.GridEX
                     if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
                     else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
                     else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
-                    else if (c.HasValueList && (c.EditType == EditType.DropDownList || c.EditType == EditType.Combo))
+                    // A combo not limited to its list takes typed text (a text column that suggests the list's texts); the others pick from it.
+                    else if (c.HasValueList && (c.EditType == EditType.DropDownList || (c.EditType == EditType.Combo && c.LimitToList)))
                     {
                         var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
                         foreach (var i in c.ValueList) if (!cb.Items.Contains(i.Text)) cb.Items.Add(i.Text);

@@ -72,9 +72,10 @@ namespace Janus.Windows.GridEX.EditControls
         }
 
         // Zero behaviours give 0, DBNull ones DBNull, the other null ones (ValueNull, Null, SetToNull...), EmptyString and
-        // InitialValue Nothing (the investor profile writes its EmptyString boxes into string fields, its calculator reads them
-        // as numbers; the buyer's InitialValue boxes start at Nothing in their designer and are read the same way).
-        private object EmptyValue => Has("Zero") ? (object)0m : Has("DBNull") || !(Has("Null") || Has("Empty") || Has("Initial")) ? DBNull.Value : null;
+        // InitialValue and NoAction Nothing (the investor profile writes its EmptyString boxes into string fields, its calculator
+        // reads them as numbers; the buyer's InitialValue boxes start at Nothing in their designer and are read the same way; the
+        // financing quote compares its NoAction boxes with 0 and writes them into string fields).
+        private object EmptyValue => Has("Zero") ? (object)0m : Has("DBNull") || !(Has("Null") || Has("Empty") || Has("Initial") || Has("NoAction")) ? DBNull.Value : null;
         private bool Has(string word) => NullBehavior.ToString().IndexOf(word, StringComparison.OrdinalIgnoreCase) >= 0;
 
         private void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
