@@ -29,11 +29,11 @@ Public Module GlobalFunctions
     Public Function SqlFormatNumberValue(ByVal str As String, Optional allowzero As Boolean = True, Optional DecimalPlaces As Integer = -1) As String
         Dim numValue As String
 
-        ' IsNumeric runs on the raw text, so "$1,234" passes, while "", Nothing and "abc" return
-        ' "NULL".
+        ' Group separators and the currency sign are taken off before the check, so "$1,234"
+        ' passes (Mono's IsNumeric refuses them), while "", Nothing and "abc" return "NULL".
+        str = Replace(str, ",", "")
+        str = Replace(str, "$", "")  '' Might occur when doing numeric compares
         If IsNumeric(str) Then
-            str = Replace(str, ",", "")
-            str = Replace(str, "$", "")  '' Might occur when doing numeric compares
             ' Only the exact text "0" is nulled when allowzero is False, so "0.00" passes through.
             numValue = CStr(IIf(str = vbNullString Or (str = "0" And Not allowzero), "NULL", str))
         Else
