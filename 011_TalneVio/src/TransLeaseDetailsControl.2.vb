@@ -71,7 +71,7 @@ Partial Public Class TransLeaseDetailsControl
         'commisions
         Dim strContacts As String = TalneVio.Global.Functions.User.GetUCsForAssortedLists(ZallaLix.Global.PublicVariables.CurrentUserContactInfo.UniqueCode, False, True, True)
 
-        Dim blnUserdDoesHaveRightToViewThisCommission As Boolean = objCommish.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(16, 3), 11, OfferUC, strContacts)
+        Dim blnUserdDoesHaveRightToViewThisCommission As Boolean = objCommish.DoesUserHaveRightToViewThisCommission(FenriLio.PublicVariables.CurrentUserID, TalneVio.Global.Functions.Deals.GetGeneralDealFromSpecificDeal(LeasingDealUC, 3), 11, OfferUC, strContacts)
         ' The commissions tab is shown and filled only when the user has the right to view this
         ' commission; otherwise it is hidden and never filled.
         If blnUserdDoesHaveRightToViewThisCommission = True Then
