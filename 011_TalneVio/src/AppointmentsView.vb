@@ -109,12 +109,13 @@ Public Class AppointmentsView
     End Sub
 
     ''' <summary>
-    ''' Open (and a double-click on an appointment) shows the selected appointment in its window.
+    ''' Open (and a double-click on an appointment) shows the selected appointment in its window, by its
+    ''' code: an occurrence opens its series.
     ''' </summary>
     Public Overrides Sub Edit()
         Dim appointment As ScheduleAppointment = CType(CurrentItem, ScheduleAppointment)
         If appointment Is Nothing Then Exit Sub
-        Call CreateNewAppointment(appointment.StartTime, appointment.Duration, appointment, False, True)
+        AppointmentsForm.OpenExistingAppointment(CInt(appointment.GetValue("AppointmentsUC")))
     End Sub
 
     Private Sub Schedule_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles Schedule.DoubleClick

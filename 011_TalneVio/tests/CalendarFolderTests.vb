@@ -47,13 +47,12 @@ Public Class CalendarFolderTests
         TalneVioApp.MainForm.Dispose()
     End Sub
 
-    ' The Calendar folder as the main window opens it, after a login.
+    ' The Calendar folder as the main window opens it (its folder list's), after a login.
     Private Shared Function OpenCalendar(ByRef userID As String) As AppointmentsView
         userID = WindowsOpenTests.LogIn()
         WindowsOpenTests.WithMainWindow()
-        Dim calendar As New CalendarFolder
-        TalneVioApp.MainForm.CurrentFolder = calendar
-        Return CType(calendar.CurrentContentView, AppointmentsView)
+        TalneVioApp.MainForm.CurrentFolder = TalneVioApp.RootFolder.CalendarFolder
+        Return CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, AppointmentsView)
     End Function
 
     ' A stored appointment's column, by its code.
