@@ -148,6 +148,9 @@ Public Class TransactionFormTests
                          f.Close()
                      End Sub},
             {"bids kept", Sub()
+                              Assert.True((New SRBusinessLogic.SRBLDocuments).SaveDocument(New ZallaLix.clsDocuments With {.DocumentTableUC_FK = CStr(FenriLio.Enums.eTables.eBidTable), .DocumentRecordUC_FK = bidUCs(0),
+                                  .DocumentPath = "offer.doc", .DocumentDescription = "Signed offer", .DocumentIsWebsite = "False", .DocumentIsLinkToComputer = "False", .DocumentType = "1",
+                                  .DocumentWhoEnteredUserLogin_FK = userID, .DocumentLocationChosenByUser = "False"}))
                               Dim f As TransactionForm = Open(dealUC)
                               Assert.Equal("9", TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(M(f, "cmbDealCreator")))
                               Assert.Equal(520000D, CDec(M(f, "txtPrice").Value))
@@ -165,6 +168,8 @@ Public Class TransactionFormTests
                               Assert.Equal(510000D, CDec(M(M(f, "BidDetails"), "txtBidPrice").Value))
                               Assert.Equal(CStr(buyerUC), TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(M(M(f, "BidDetails"), "cmbBidder")))
                               Assert.Equal("$30,600.00", M(M(M(f, "BidDetails"), "CommishControl"), "lblBrokerTotalAmount").Text)
+                              Dim documents As Janus.Windows.GridEX.GridEX = M(M(M(f, "BidDetails"), "BidDocControl"), "gexDocuments")
+                              Assert.Contains(documents.GetRows(), Function(r) documents.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn).Any(Function(c) r.Cells(c.Key).Text = "Signed offer"))
                               ' Find matching contacts: the buyers whose profiles fit the deal, the buyer imported
                               EventHandlerTests.Click(f, "cmdFindContacts")
                               CType(M(f, "mnuFindContacts"), ContextMenuStrip).Items(0).PerformClick()
