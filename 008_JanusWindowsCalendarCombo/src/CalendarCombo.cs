@@ -435,7 +435,8 @@ namespace Janus.Windows.CalendarCombo
 					value = MinDate;
 				if(value > MaxDate)
 					value = MaxDate;
-				if(value != currentValue || (textDirty && textBox!=null && textBox.Text!=""))
+				// A null date takes the value even when it equals the date it held before it was made null.
+				if(value != currentValue || isNullDate || (textDirty && textBox!=null && textBox.Text!=""))
 				{
 					if (isNullDate)
 					{

@@ -240,7 +240,7 @@ Public Class TransactionFormTests
 
     ' A leasing deal on a house, on which the user is the tenant's broker: two offers to a tenant
     ' with their monthly rent. Opened again, the window lists both offers with their monthly rent
-    ' and shows an offer's rent and tenant.
+    ' and shows an offer's rent, start date and tenant.
     <Fact>
     Public Sub LeasingDealKeepsItsOffersWithTheirMonthlyRent()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -270,6 +270,7 @@ Public Class TransactionFormTests
                                 Assert.Equal({tenant.FileAs, tenant.FileAs}, Listed(f, "OfferList", "gexOffers").Select(Function(o) o("Tenant")))
                                 ClickRow(f, "OfferList", "gexOffers", "HiddenUC", offerUCs(1))
                                 Assert.Equal(2650D, CDec(M(M(f, "OfferDetails"), "txtMonthlyRent").Value))
+                                Assert.Equal(CObj(Today), CType(M(M(f, "OfferDetails"), "txtStartDate"), Janus.Windows.CalendarCombo.CalendarCombo).BindableValue)
                                 Assert.Equal(CStr(tenantUC), TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(M(M(f, "OfferDetails"), "cmbTenant")))
                                 f.Close()
                             End Sub}}
