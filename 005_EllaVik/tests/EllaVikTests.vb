@@ -6,7 +6,7 @@ Imports Xunit
 
 Public Class SendEmailTests
     ' A one-message SMTP server on 127.0.0.1: it accepts every command and keeps what the client sent.
-    Private Shared Function Serve(ByVal listener As TcpListener, ByVal received As Text.StringBuilder) As Thread
+    Public Shared Function Serve(ByVal listener As TcpListener, ByVal received As Text.StringBuilder) As Thread
         Dim server As New Thread(
             Sub()
                 Using client = listener.AcceptTcpClient()

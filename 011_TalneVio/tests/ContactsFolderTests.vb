@@ -322,4 +322,48 @@ Public Class ContactsFolderTests
         f.Close()
     End Sub
 
+    ' With the admin window's e-mail settings pointing at an SMTP listener on 127.0.0.1, an e-mail
+    ' written in the contact window's e-mail window reaches it, to the contact's address.
+    <Fact>
+    Public Sub AnEmailFromTheContactWindowReachesTheConfiguredServer()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Eve", .LastName = "Mail" & userID, .FileAs = "Mail" & userID & ", Eve", .EMail1 = "eve@example.test", .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim received As New Text.StringBuilder
+        Dim server As Threading.Thread = EllaVik.Tests.SendEmailTests.Serve(listener, received)
+        Dim settings As ZallaLix.clsAdmin.clsEmailSettings = ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings
+        Dim external As ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions = settings.ExternalEmails, host As String = settings.EmailServerHostName, port As Long = settings.ServerPortNumber
+        Try
+            Driving(New Dictionary(Of Type, Action(Of Form)) From {
+                {GetType(frmAdminEmailSettings), Sub(admin)
+                                                     EventHandlerTests.Member(admin, "optExtCompanyServer").Checked = True
+                                                     EventHandlerTests.Member(admin, "txtEmailServerHostName").Text = "127.0.0.1"
+                                                     EventHandlerTests.Member(admin, "txtEmailPort").Text = CStr(CType(listener.LocalEndpoint, Net.IPEndPoint).Port)
+                                                     EventHandlerTests.Click(admin, "cmdSave")
+                                                     admin.Close()
+                                                 End Sub}},
+                AddressOf frmAdminEmailSettings.OpenForm)
+            Dim f As ContactForm = OpenFromTheList(main, uc)
+            EventHandlerTests.Click(EventHandlerTests.Member(f, "ContactControl"), "btnLabelEMail")
+            Dim email As frmEmailOptions = Application.OpenForms.OfType(Of frmEmailOptions)().Single()
+            Assert.Contains("eve@example.test", EventHandlerTests.Member(email, "txtEmailAddressTo").Text)
+            EventHandlerTests.Member(email, "txtSubject").Text = "Hello " & userID
+            EventHandlerTests.Member(email, "txtMessage").Text = "About the house"
+            EventHandlerTests.Click(email, "cmdSend")
+            server.Join(10000)
+            f.Close()
+        Finally
+            listener.Stop()
+            settings.ExternalEmails = external
+            settings.EmailServerHostName = host
+            settings.ServerPortNumber = port
+            settings.SaveSettingsToDb()
+        End Try
+        Assert.Contains("RCPT TO:<eve@example.test>", received.ToString())
+        Assert.Contains("Subject: Hello " & userID, received.ToString())
+        Assert.Contains("About the house", received.ToString())
+    End Sub
+
 End Class
