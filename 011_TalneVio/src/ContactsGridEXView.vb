@@ -87,6 +87,13 @@ Public Class ContactsGridEXView
         If CanEdit Then Edit()
     End Sub
 
+    Private Sub GridEX_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridEX.KeyDown
+        If e.KeyCode = Keys.Enter AndAlso CanEdit Then
+            e.Handled = True
+            Edit()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Folder view changed 
     ''' </summary>
