@@ -153,6 +153,7 @@ Public Class MainForm
     Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSearch1.KeyDown, txtSearch2.KeyDown, txtSearch3.KeyDown, txtSearch4.KeyDown, txtSearch5.KeyDown, txtSearch6.KeyDown
         If e.KeyCode = Keys.Enter AndAlso CurrentContentView IsNot Nothing Then
             CurrentContentView.Search(txtSearch1, txtSearch2, txtSearch3, txtSearch4, txtSearch5, txtSearch6, "")
+            ResetStatusBarInfo()
         End If
     End Sub
 
