@@ -106,6 +106,9 @@ Public Class ContactProfileCollectionDataControl
             mEditor.AllowEdit = AllowEdit
             pnlProfile.Controls.Add(mEditor)
             mEditor.FillProfileForm(mContactForm, mCollection, index)
+            ' FillProfileForm makes a plain profile a commercial or residential one, which the
+            ' conversion leaves without its kind.
+            mCollection(index).ABookProfileClassTypeUC_FK = profile.ABookProfileClassTypeUC_FK
             ' The panel shows the view of its profile, commercial or residential (FillProfileForm has
             ' made the profile one or the other), as the panel's calculator and property types read it.
             mEditor.SetupDealTypeView(IIf(Functions.Misc.GetProfileTypeDescription(mCollection(index)) Like "*Commercial", FenriLio.Enums.eABookProfileDealViewTypes.eCommercial, FenriLio.Enums.eABookProfileDealViewTypes.eResidential))
@@ -168,6 +171,8 @@ Public Class ContactProfileCollectionDataControl
         If mIndex < 0 Or mEditor Is Nothing Then Exit Sub
         mEditor.FillProfileObject()
         mCollection(mIndex).ABookProfileDealStatusIsActive = cmbDealStatus.GetComboSelectionValue()
+        ' Save profile marks the shown profile to be saved (the buyer's panel reports no edits).
+        If chkMarkToSave.Checked Then mCollection(mIndex).MarkToSave = True
     End Sub
 
     Public Function ValidateSave() As Boolean

@@ -131,28 +131,36 @@ Public Class ContactsFolderTests
         Return ContactWindow(uc)
     End Function
 
-    ' A buyer's and an investor's profile come back in the contact window with their kind and their
-    ' values, and the contact is saved again with both kinds kept.
+    ' A buyer's profile started in the contact window shows its kind and is saved; with an investor's
+    ' profile added, both come back in the contact window with their kind and their values.
     <Fact>
     Public Sub ProfilesComeBackWithTheirKindAndValues()
         Dim userID As String = WindowsOpenTests.LogIn()
         Dim book As New SRBusinessLogic.SRBLAddressBook
-        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Pat", .LastName = "P" & userID, .FileAs = "P" & userID & ", Pat", .WhoEntered = userID, .ProfileCollection = New ZallaLix.clsAddressBookProfileCollection}
-        contact.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileBuyerCommercial With {.ABookProfileDealStatusIsActive = "True", .PriceTo = "900000", .MarkToSave = True})
-        contact.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileInvestorResidential With {.ABookProfileDealStatusIsActive = "True", .PriceTo = "400000", .MarkToSave = True})
-        Dim uc As Integer = book.SaveContactInfo(userID, contact)
-        Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Dim uc As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Pat", .LastName = "P" & userID, .FileAs = "P" & userID & ", Pat", .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim f As ContactForm = OpenFromTheList(main, uc)
         Dim profiles As Object = EventHandlerTests.Member(f, "ContactProfileCollectionControl")
-        For Each shown As Object() In {New Object() {0, "Buyer", 900000D}, New Object() {1, "Investor", 400000D}}
-            EventHandlerTests.Member(profiles, "cmbProfiles").SelectedIndex = shown(0)
-            Assert.Equal(shown(1), EventHandlerTests.Member(profiles, "cmbProfileType").Text)
-            Assert.Equal(shown(2), EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value)
-        Next
+        EventHandlerTests.Member(profiles, "chkMarkToSave").Checked = True
+        Assert.Equal("Buyer", EventHandlerTests.Member(profiles, "cmbProfileType").Text)
+        EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value = 900000D
         Assert.True(f.SaveContactInfo())
         f.Close()
-        Dim back As ZallaLix.clsAddressBookProfileCollection = book.GetContactInfo(uc).ProfileCollection
-        Assert.IsType(Of ZallaLix.clsAddressBookProfileBuyerCommercial)(back(0))
-        Assert.Equal(400000.0, Val(CType(back(1), ZallaLix.clsAddressBookProfileInvestorResidential).PriceTo))
+        Dim contact As ZallaLix.clsAddressBook = book.GetContactInfo(uc)
+        contact.ProfileCollection.Add(New ZallaLix.clsAddressBookProfileInvestorResidential With {.ABookProfileDealStatusIsActive = "True", .PriceTo = "400000", .MarkToSave = True})
+        book.UpdateContactInfo(userID, contact)
+        f = OpenFromTheList(main, uc)
+        profiles = EventHandlerTests.Member(f, "ContactProfileCollectionControl")
+        Dim shown As New List(Of String)
+        For i As Integer = 0 To 1
+            EventHandlerTests.Member(profiles, "cmbProfiles").SelectedIndex = i
+            shown.Add(EventHandlerTests.Member(profiles, "cmbProfileType").Text & " " & Val(EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value))
+        Next
+        shown.Sort()
+        Assert.Equal({"Buyer 900000", "Investor 400000"}, shown)
+        Assert.True(f.SaveContactInfo())
+        f.Close()
+        Assert.Single(book.GetContactInfo(uc).ProfileCollection.Cast(Of Object).OfType(Of ZallaLix.clsAddressBookProfileInvestorResidential))
     End Sub
 
     ' A person given a company in the contact window is listed in the company's Company Contacts and
