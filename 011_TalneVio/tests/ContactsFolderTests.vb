@@ -9,9 +9,12 @@ Imports Xunit
 Public Class ContactsFolderTests
     Implements IDisposable
 
-    ' Each test leaves the level as the other tests take it and closes its main window.
+    ' Each test leaves the level as the other tests take it and closes the windows it opened.
     Public Sub Dispose() Implements IDisposable.Dispose
         ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is MainForm).ToList()
+            f.Close()
+        Next
         If TalneVioApp.MainForm IsNot Nothing Then TalneVioApp.MainForm.Dispose()
     End Sub
 
