@@ -146,7 +146,8 @@ Public Class ContactsFolderTests
         Dim profiles As Object = EventHandlerTests.Member(f, "ContactProfileCollectionControl")
         EventHandlerTests.Member(profiles, "chkMarkToSave").Checked = True
         Assert.Equal("Buyer", EventHandlerTests.Member(profiles, "cmbProfileType").Text)
-        EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value = 900000D
+        EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceFrom").Value = 700000D
+        EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value = 800000D
         Assert.True(f.SaveContactInfo())
         f.Close()
         Dim contact As ZallaLix.clsAddressBook = book.GetContactInfo(uc)
@@ -160,7 +161,7 @@ Public Class ContactsFolderTests
             shown.Add(EventHandlerTests.Member(profiles, "cmbProfileType").Text & " " & Val(EventHandlerTests.Member(EventHandlerTests.Member(profiles, "pnlProfile").Controls(0), "txtPriceTo").Value))
         Next
         shown.Sort()
-        Assert.Equal({"Buyer 900000", "Investor 400000"}, shown)
+        Assert.Equal({"Buyer 800000", "Investor 400000"}, shown)
         Assert.True(f.SaveContactInfo())
         f.Close()
         Assert.Single(book.GetContactInfo(uc).ProfileCollection.Cast(Of Object).OfType(Of ZallaLix.clsAddressBookProfileInvestorResidential))
@@ -277,8 +278,8 @@ Public Class ContactsFolderTests
         f.Close()
     End Sub
 
-    ' The contact window's View All lists the contact's two activities and opens the one chosen for
-    ' edit, its comments shown.
+    ' The contact window shows the contact's last activity, and its View All lists the two activities
+    ' and opens the one chosen for edit, its comments shown.
     <Fact>
     Public Sub TwoActivitiesShowInViewAllAndOpenForEdit()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -289,6 +290,7 @@ Public Class ContactsFolderTests
                 .ABActivityDateTimeEntered = CStr(Now), .ABActivityWhoEnteredUserLogin_FK = userID}))
         Next
         Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Assert.Contains("Sent the listing", EventHandlerTests.Member(EventHandlerTests.Member(f, "ContactControl"), "lblActivity").Text)
         Dim listed As New List(Of String), edited As New List(Of String)
         Driving(New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(ActivityList), Sub(list)

@@ -302,6 +302,7 @@ Public Class SYSATRAAddressBook
         contact.PhoneBusinessFax = dr("PhoneBusinessFax") & ""
         contact.RelatedContacts = dr("ABookRelatedContacts") & ""
         contact.OwnerID = GetContactOwner(UniqueCode)
+        contact.LastActivityInfo = GetContactActivityInfo(UniqueCode)
 
         GetContactLocationArray(UniqueCode, contact)
 
