@@ -133,8 +133,6 @@ Public Class MainForm
     ''' </summary>
     Private Shared ReadOnly SearchColumns As New Dictionary(Of Type, String()) From {
         {GetType(ContactsGridEXView), {"ABookFirstName", "ABookLastName", "ABookCompanyName", ""}},
-        {GetType(PropertiesGridEXView), {"PropertyFileAsName", "PropertyUC", "PropertyStreetName", "PropertyDescription", "PropertyCity", "PropertyZip"}},
-        {GetType(TransactionsGridEXView), {"DealName", "PropertyName", "MainContact", "FileNumber", "PropertyCity", "PropertyZip"}},
         {GetType(DocumentsGridEXView), {"", "", ""}}}
 
     Private Sub ShowSearchBoxes(ByVal view As ContentViewControl)
@@ -142,8 +140,9 @@ Public Class MainForm
         If view IsNot Nothing Then SearchColumns.TryGetValue(view.GetType(), columns)
         Dim boxes() As SRCustomControls.SRTextBox = {txtSearch1, txtSearch2, txtSearch3, txtSearch4, txtSearch5, txtSearch6}
         For i As Integer = 0 To boxes.Length - 1
-            boxes(i).Visible = columns IsNot Nothing AndAlso i < columns.Length
-            boxes(i).Tag = If(boxes(i).Visible, columns(i), Nothing)
+            Dim shown As Boolean = columns IsNot Nothing AndAlso i < columns.Length
+            boxes(i).Visible = shown
+            boxes(i).Tag = If(shown, columns(i), Nothing)
         Next
     End Sub
 
