@@ -296,7 +296,7 @@ Public Class SYSATRADealProcSchedule
         ' When no entry has a numeric key, the list stays empty and this deletes every schedule
         ' entry of the deal record. Saving an empty collection therefore clears the deal's whole
         ' schedule.
-        DeleteDealProcScheduleOnDealNotInCollection(DealRecordUC, DealProcScheduleCol)
+        DeleteDealProcScheduleOnDealNotInCollection(DealRecordUC, DealProcScheduleCol, DealType)
 
         For Each p In DealProcScheduleCol
             ' Every entry is stamped with the deal record and type, even those not saved. The
@@ -309,10 +309,11 @@ Public Class SYSATRADealProcSchedule
         Next
     End Function
     ''' <summary>
-    ''' Removes the stored entries of a deal record whose keys are not in the collection. It filters
-    ''' on the record key only, not on the deal type.
+    ''' Removes the stored entries of a deal record whose keys are not in the collection. The record
+    ''' key is the brokerage, financing or leasing code, which each numbers on its own, so the deal
+    ''' type is matched too.
     ''' </summary>
-    Public Function DeleteDealProcScheduleOnDealNotInCollection(ByVal DealRecorduc As Long, ByVal DealProcScheduleCol As clsDealProcScheduleCollection) As Boolean
+    Public Function DeleteDealProcScheduleOnDealNotInCollection(ByVal DealRecorduc As Long, ByVal DealProcScheduleCol As clsDealProcScheduleCollection, ByVal DealType As Integer) As Boolean
         Dim p As clsDealProcSchedule
         Dim strList As String
 
@@ -326,13 +327,14 @@ Public Class SYSATRADealProcSchedule
         Next
 
         If strList = "" Then
-            Me.SQL = "DELETE FROM tblDealProcSchedule WHERE [DealProcScheduleRecordUC_FK] = " & DealRecorduc
+            Me.SQL = "DELETE FROM tblDealProcSchedule WHERE [DealProcScheduleRecordUC_FK] = " & DealRecorduc & " AND [DealProcScheduleDealTypeUC_FK] = @DealType"
         Else
-            Me.SQL = "DELETE FROM tblDealProcSchedule WHERE [DealProcScheduleRecordUC_FK] = " & DealRecorduc & _
+            Me.SQL = "DELETE FROM tblDealProcSchedule WHERE [DealProcScheduleRecordUC_FK] = " & DealRecorduc & " AND [DealProcScheduleDealTypeUC_FK] = @DealType" & _
             " AND [DealProcScheduleUC] NOT IN (" & strList & ")"
         End If
 
         Me.InitializeCommand()
+        AddParameter("@DealType", SqlDbType.Int, 4, DealType)
         Me.ExecuteStoredProcedure()
         Return True
     End Function
