@@ -590,6 +590,8 @@ namespace Janus.Windows.GridEX
             var cancel = new CancelEventArgs();
             AddingRecord?.Invoke(this, cancel);
             if (cancel.Cancel) { row.pending = null; RowEditCanceled?.Invoke(this, new RowActionEventArgs(row)); view.Invalidate(); return; }
+            // The handler may have canceled the row's edit itself (CancelCurrentEdit).
+            if (row.pending == null) return;
             var values = row.pending; row.pending = null;
             var item = bl.AddNew();
             var added = new GridEXRow(this, RowType.Record, item);
