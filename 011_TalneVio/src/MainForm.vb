@@ -118,7 +118,9 @@ Public Class MainForm
             End If
             view.FolderView = mCurrentFolder.CurrentView
         End If
-        pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso (mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch
+        ' The quick search shows for a folder that offers it, or whose view has a search of its own.
+        pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso ((mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch OrElse _
+            (view IsNot Nothing AndAlso view.GetType().GetMethod("Search").DeclaringType IsNot GetType(ContentViewControl)))
         FillViewCommands()
         ShowSearchBoxes(view)
         BindReadingPane()
@@ -129,10 +131,12 @@ Public Class MainForm
     ''' The grid column each quick search box searches in a view, as the views' Search reads it from
     ''' the box's Tag; a view shows as many boxes as it names. The contacts' fourth box searches every
     ''' phone column (PhoneLabelNames), the documents' boxes load the list by property, contact and
-    ''' description.
+    ''' description; the properties' second box takes a property's ID.
     ''' </summary>
     Private Shared ReadOnly SearchColumns As New Dictionary(Of Type, String()) From {
         {GetType(ContactsGridEXView), {"ABookFirstName", "ABookLastName", "ABookCompanyName", ""}},
+        {GetType(PropertiesGridEXView), {"PropertyFileAsName", "PropertyUC", "PropertyStreetName", "PropertyDescription", "PropertyCity", "PropertyZip"}},
+        {GetType(TransactionsGridEXView), {"DealName", "PropertyName", "MainContact", "FileNumber", "PropertyCity", "PropertyZip"}},
         {GetType(DocumentsGridEXView), {"", "", ""}}}
 
     Private Sub ShowSearchBoxes(ByVal view As ContentViewControl)
@@ -189,6 +193,21 @@ Public Class MainForm
     Public Function DidLayoutChange(ByVal viewName As String) As Boolean
         Return False
     End Function
+
+    ''' <summary>
+    ''' A record of the given folders' kind was saved or deleted in a window: the folder shown reloads
+    ''' at once, the other loaded ones the next time they are shown.
+    ''' </summary>
+    Public Sub ReloadFolders(ByVal ParamArray folderTypes() As Type)
+        For Each folder As ApplicationFolder In mLoadedFolders.ToArray()
+            If Array.IndexOf(folderTypes, folder.GetType()) < 0 Then Continue For
+            If folder Is mCurrentFolder Then
+                folder.Load()
+            Else
+                mLoadedFolders.Remove(folder)
+            End If
+        Next
+    End Sub
 
     Private Sub SelectFolderNode(ByVal nodes As TreeNodeCollection, ByVal folder As ApplicationFolder)
         For Each node As TreeNode In nodes

@@ -11,7 +11,7 @@ Public Class NewPropertyWizardForm
     Private mPackageUC As Long
     ''' <summary>
     ''' The window the wizard was started from; a package's property list is refreshed after the
-    ''' save.
+    ''' save, as are the property folders.
     ''' </summary>
     Private mCaller As Form
 
@@ -100,6 +100,7 @@ Public Class NewPropertyWizardForm
         If Not mCaller Is Nothing AndAlso Not mCaller.IsDisposed AndAlso TypeOf mCaller Is PropertyList Then
             DirectCast(mCaller, PropertyList).RefreshList()
         End If
+        TalneVioApp.MainForm.ReloadFolders(GetType(PropertiesFolder), GetType(PropertiesSubFolder))
         Me.Close()
         PropertyForm.OpenForm(CLng(prop.PropertyUC))
     End Sub

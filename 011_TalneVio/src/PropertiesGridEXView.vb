@@ -50,6 +50,56 @@ Public Class PropertiesGridEXView
         End Get
     End Property
 
+    ''' <summary>
+    ''' A property the user may edit may be deleted by a user holding the delete right (above the
+    ''' Basic level every right is checked).
+    ''' </summary>
+    Public Overrides ReadOnly Property CanDelete() As Boolean
+        Get
+            If Not CanEdit Then Return False
+            Return clsSYSATRAGlobal.SoftwareLevel <= FenriLio.Enums.eSoftwareLevel.eBasic OrElse _
+                (New SRBusinessLogic.SRBLUserSecurity).HasSecurityRight(clsSYSATRAGlobal.dsSecurityRights, FenriLio.Enums.eSecurityRight.eDeleteProperties)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Opens the selected property in its window.
+    ''' </summary>
+    Public Overrides Sub Edit()
+        Dim uc As Long = CLng(Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "PropertyUC", True, True)))
+        If uc <> 0 Then PropertyForm.OpenForm(uc)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected property with its deals once the user confirms, and lists the property
+    ''' and deal folders again.
+    ''' </summary>
+    Public Overrides Function Delete() As Boolean
+        Dim uc As Long = CLng(Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(GridEX, "PropertyUC", True, True)))
+        If uc = 0 OrElse Not CanDelete Then Return False
+        If TalneVio.Global.MsgBoxes.Delete() <> MsgBoxResult.Yes Then Return False
+        If Not (New SRBusinessLogic.SRBLProperty).DeleteProperty(uc) Then Return False
+        TalneVioApp.MainForm.ReloadFolders(GetType(PropertiesFolder), GetType(PropertiesSubFolder), GetType(TransactionsFolder), GetType(TransactionsSubFolder))
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A double-click or Enter opens the row, the Delete key deletes it as the Delete command does.
+    ''' </summary>
+    Private Sub GridEX_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX.DoubleClick
+        If CanEdit Then Edit()
+    End Sub
+
+    Private Sub GridEX_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GridEX.KeyDown
+        If e.KeyCode = Keys.Enter AndAlso CanEdit Then
+            Edit()
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Delete Then
+            Delete()
+            e.Handled = True
+        End If
+    End Sub
+
     Protected Overrides Sub OnFolderViewChanged()
         Dim bsellCanApproveDelayedJobs As Boolean = TalneVioApp.CanApprove
 

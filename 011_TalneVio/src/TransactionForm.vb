@@ -702,6 +702,7 @@ Partial Public Class TransactionForm
         End If
         If Not SaveItem() Then Return False
         cmdSaveFake.Enabled = False
+        TalneVioApp.MainForm.ReloadFolders(GetType(TransactionsFolder), GetType(TransactionsSubFolder))
         Return True
     End Function
 

@@ -37,6 +37,54 @@ Public Class TransactionsGridEXView
         End Get
     End Property
 
+    ''' <summary>
+    ''' A deal the user may edit may be deleted.
+    ''' </summary>
+    Public Overrides ReadOnly Property CanDelete() As Boolean
+        Get
+            Return CanEdit
+        End Get
+    End Property
+
+#End Region
+
+#Region " Open and Delete "
+    ''' <summary>
+    ''' Opens the selected deal in its window.
+    ''' </summary>
+    Public Overrides Sub Edit()
+        Dim uc As Long = CLng(Val([Global].Functions.GridEx.GetSelectedCellValue(GridEX, "DealUC", True, True)))
+        If uc <> 0 Then TransactionForm.OpenForm(uc, False)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected deal once the user confirms, and lists the deal folders again.
+    ''' </summary>
+    Public Overrides Function Delete() As Boolean
+        Dim uc As Long = CLng(Val([Global].Functions.GridEx.GetSelectedCellValue(GridEX, "DealUC", True, True)))
+        If uc = 0 OrElse Not CanDelete Then Return False
+        If [Global].MsgBoxes.Delete() <> MsgBoxResult.Yes Then Return False
+        If (New SRBusinessLogic.SRBLDeal).DeleteDeal(uc) = 0 Then Return False
+        TalneVioApp.MainForm.ReloadFolders(GetType(TransactionsFolder), GetType(TransactionsSubFolder))
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A double-click or Enter opens the row, the Delete key deletes it as the Delete command does.
+    ''' </summary>
+    Private Sub GridEX_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX.DoubleClick
+        If CanEdit Then Edit()
+    End Sub
+
+    Private Sub GridEX_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridEX.KeyDown
+        If e.KeyCode = Keys.Enter AndAlso CanEdit Then
+            Edit()
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Delete Then
+            Delete()
+            e.Handled = True
+        End If
+    End Sub
 #End Region
 
 #Region " Object Management "
