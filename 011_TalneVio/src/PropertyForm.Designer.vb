@@ -58,12 +58,31 @@ Partial Class PropertyForm
         Me.cmdReplacementReserves = New SRCustomControls.SRButton
         Me.txtReplacementReserve = New SRCustomControls.SRTextBoxCurrency
         Me.chkPropertyFinancialMarkToSave = New SRCustomControls.SRCheckBox
+        Me.lblDeals = New SRCustomControls.SRLabel
+        Me.gexDeals = New Janus.Windows.GridEX.GridEX
+        Me.lblDealName = New SRCustomControls.SRLabel
+        Me.txtDealName = New SRCustomControls.SRTextBox
+        Me.lblDealStatus = New SRCustomControls.SRLabel
+        Me.cmbDealStatus = New SRCustomControls.SRUIComboBox
+        Me.lblDealPrice = New SRCustomControls.SRLabel
+        Me.txtDealPrice = New SRCustomControls.SRTextBoxCurrency
+        Me.lblDealMainContact = New SRCustomControls.SRLabel
+        Me.cmbDealMainContact = New SRCustomControls.SRUIComboBox
+        Me.cmbDealType = New SRCustomControls.SRUIComboBox
+        Me.cmdNewDeal = New SRCustomControls.SRButton
+        Me.cmdOpenDeal = New SRCustomControls.SRButton
+        Me.cmdProcessingSchedule = New SRCustomControls.SRButton
+        Me.cmdActionPlan = New SRCustomControls.SRButton
+        Me.cmdStatusHistory = New SRCustomControls.SRButton
+        Me.chkDealMarkToSave = New SRCustomControls.SRCheckBox
+        Me.cmdPrint = New SRCustomControls.SRButton
         Me.cmdSave = New SRCustomControls.SRButton
         Me.cmdClose = New SRCustomControls.SRButton
         CType(Me.BackPanel, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BackPanel.SuspendLayout()
         CType(Me.gexRentRoll, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.gexExpenses, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gexDeals, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'BackPanel
@@ -108,13 +127,31 @@ Partial Class PropertyForm
         Me.BackPanel.Controls.Add(Me.cmdReplacementReserves)
         Me.BackPanel.Controls.Add(Me.txtReplacementReserve)
         Me.BackPanel.Controls.Add(Me.chkPropertyFinancialMarkToSave)
+        Me.BackPanel.Controls.Add(Me.lblDeals)
+        Me.BackPanel.Controls.Add(Me.gexDeals)
+        Me.BackPanel.Controls.Add(Me.lblDealName)
+        Me.BackPanel.Controls.Add(Me.txtDealName)
+        Me.BackPanel.Controls.Add(Me.lblDealStatus)
+        Me.BackPanel.Controls.Add(Me.cmbDealStatus)
+        Me.BackPanel.Controls.Add(Me.lblDealPrice)
+        Me.BackPanel.Controls.Add(Me.txtDealPrice)
+        Me.BackPanel.Controls.Add(Me.lblDealMainContact)
+        Me.BackPanel.Controls.Add(Me.cmbDealMainContact)
+        Me.BackPanel.Controls.Add(Me.cmbDealType)
+        Me.BackPanel.Controls.Add(Me.cmdNewDeal)
+        Me.BackPanel.Controls.Add(Me.cmdOpenDeal)
+        Me.BackPanel.Controls.Add(Me.cmdProcessingSchedule)
+        Me.BackPanel.Controls.Add(Me.cmdActionPlan)
+        Me.BackPanel.Controls.Add(Me.cmdStatusHistory)
+        Me.BackPanel.Controls.Add(Me.chkDealMarkToSave)
+        Me.BackPanel.Controls.Add(Me.cmdPrint)
         Me.BackPanel.Controls.Add(Me.cmdSave)
         Me.BackPanel.Controls.Add(Me.cmdClose)
         Me.BackPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BackPanel.FrameStyle = Janus.Windows.EditControls.FrameStyle.None
         Me.BackPanel.Location = New System.Drawing.Point(0, 0)
         Me.BackPanel.Name = "BackPanel"
-        Me.BackPanel.Size = New System.Drawing.Size(744, 588)
+        Me.BackPanel.Size = New System.Drawing.Size(744, 820)
         Me.BackPanel.TabIndex = 0
         Me.BackPanel.VisualStyle = Janus.Windows.UI.Dock.PanelVisualStyle.Office2003
         '
@@ -424,30 +461,182 @@ Partial Class PropertyForm
         Me.chkPropertyFinancialMarkToSave.TabIndex = 38
         Me.chkPropertyFinancialMarkToSave.Visible = False
         '
+        'lblDeals
+        '
+        Me.lblDeals.Location = New System.Drawing.Point(12, 552)
+        Me.lblDeals.Name = "lblDeals"
+        Me.lblDeals.Size = New System.Drawing.Size(200, 20)
+        Me.lblDeals.TabIndex = 41
+        Me.lblDeals.Text = "Transactions"
+        '
+        'gexDeals
+        '
+        Me.gexDeals.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.False
+        Me.gexDeals.GroupByBoxVisible = False
+        Me.gexDeals.Location = New System.Drawing.Point(12, 574)
+        Me.gexDeals.Name = "gexDeals"
+        Me.gexDeals.Size = New System.Drawing.Size(720, 120)
+        Me.gexDeals.TabIndex = 42
+        '
+        'lblDealName
+        '
+        Me.lblDealName.Location = New System.Drawing.Point(12, 700)
+        Me.lblDealName.Name = "lblDealName"
+        Me.lblDealName.Size = New System.Drawing.Size(90, 20)
+        Me.lblDealName.TabIndex = 43
+        Me.lblDealName.Text = "Deal Name"
+        '
+        'txtDealName
+        '
+        Me.txtDealName.Location = New System.Drawing.Point(104, 700)
+        Me.txtDealName.Name = "txtDealName"
+        Me.txtDealName.Size = New System.Drawing.Size(260, 20)
+        Me.txtDealName.TabIndex = 44
+        '
+        'lblDealStatus
+        '
+        Me.lblDealStatus.Location = New System.Drawing.Point(380, 700)
+        Me.lblDealStatus.Name = "lblDealStatus"
+        Me.lblDealStatus.Size = New System.Drawing.Size(90, 20)
+        Me.lblDealStatus.TabIndex = 45
+        Me.lblDealStatus.Text = "Status"
+        '
+        'cmbDealStatus
+        '
+        Me.cmbDealStatus.Location = New System.Drawing.Point(472, 700)
+        Me.cmbDealStatus.Name = "cmbDealStatus"
+        Me.cmbDealStatus.Size = New System.Drawing.Size(260, 20)
+        Me.cmbDealStatus.TabIndex = 46
+        '
+        'lblDealPrice
+        '
+        Me.lblDealPrice.Location = New System.Drawing.Point(12, 724)
+        Me.lblDealPrice.Name = "lblDealPrice"
+        Me.lblDealPrice.Size = New System.Drawing.Size(90, 20)
+        Me.lblDealPrice.TabIndex = 47
+        Me.lblDealPrice.Text = "Price"
+        '
+        'txtDealPrice
+        '
+        Me.txtDealPrice.Location = New System.Drawing.Point(104, 724)
+        Me.txtDealPrice.Name = "txtDealPrice"
+        Me.txtDealPrice.Size = New System.Drawing.Size(120, 20)
+        Me.txtDealPrice.TabIndex = 48
+        '
+        'lblDealMainContact
+        '
+        Me.lblDealMainContact.Location = New System.Drawing.Point(380, 724)
+        Me.lblDealMainContact.Name = "lblDealMainContact"
+        Me.lblDealMainContact.Size = New System.Drawing.Size(90, 20)
+        Me.lblDealMainContact.TabIndex = 49
+        Me.lblDealMainContact.Text = "Main Contact"
+        '
+        'cmbDealMainContact
+        '
+        Me.cmbDealMainContact.Location = New System.Drawing.Point(472, 724)
+        Me.cmbDealMainContact.Name = "cmbDealMainContact"
+        Me.cmbDealMainContact.Size = New System.Drawing.Size(260, 20)
+        Me.cmbDealMainContact.TabIndex = 50
+        '
+        'cmbDealType
+        '
+        Me.cmbDealType.Location = New System.Drawing.Point(12, 754)
+        Me.cmbDealType.Name = "cmbDealType"
+        Me.cmbDealType.Size = New System.Drawing.Size(100, 20)
+        Me.cmbDealType.TabIndex = 51
+        '
+        'cmdNewDeal
+        '
+        Me.cmdNewDeal.BackColor = System.Drawing.Color.White
+        Me.cmdNewDeal.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdNewDeal.Location = New System.Drawing.Point(116, 752)
+        Me.cmdNewDeal.Name = "cmdNewDeal"
+        Me.cmdNewDeal.Size = New System.Drawing.Size(80, 24)
+        Me.cmdNewDeal.TabIndex = 52
+        Me.cmdNewDeal.Text = "New Deal"
+        '
+        'cmdOpenDeal
+        '
+        Me.cmdOpenDeal.BackColor = System.Drawing.Color.White
+        Me.cmdOpenDeal.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdOpenDeal.Location = New System.Drawing.Point(204, 752)
+        Me.cmdOpenDeal.Name = "cmdOpenDeal"
+        Me.cmdOpenDeal.Size = New System.Drawing.Size(90, 24)
+        Me.cmdOpenDeal.TabIndex = 53
+        Me.cmdOpenDeal.Text = "Open Deal..."
+        '
+        'cmdProcessingSchedule
+        '
+        Me.cmdProcessingSchedule.BackColor = System.Drawing.Color.White
+        Me.cmdProcessingSchedule.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdProcessingSchedule.Location = New System.Drawing.Point(302, 752)
+        Me.cmdProcessingSchedule.Name = "cmdProcessingSchedule"
+        Me.cmdProcessingSchedule.Size = New System.Drawing.Size(140, 24)
+        Me.cmdProcessingSchedule.TabIndex = 54
+        Me.cmdProcessingSchedule.Text = "Processing Schedule..."
+        '
+        'cmdActionPlan
+        '
+        Me.cmdActionPlan.BackColor = System.Drawing.Color.White
+        Me.cmdActionPlan.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdActionPlan.Location = New System.Drawing.Point(450, 752)
+        Me.cmdActionPlan.Name = "cmdActionPlan"
+        Me.cmdActionPlan.Size = New System.Drawing.Size(100, 24)
+        Me.cmdActionPlan.TabIndex = 55
+        Me.cmdActionPlan.Text = "Action Plan..."
+        '
+        'cmdStatusHistory
+        '
+        Me.cmdStatusHistory.BackColor = System.Drawing.Color.White
+        Me.cmdStatusHistory.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdStatusHistory.Location = New System.Drawing.Point(558, 752)
+        Me.cmdStatusHistory.Name = "cmdStatusHistory"
+        Me.cmdStatusHistory.Size = New System.Drawing.Size(120, 24)
+        Me.cmdStatusHistory.TabIndex = 56
+        Me.cmdStatusHistory.Text = "Status History..."
+        '
+        'chkDealMarkToSave
+        '
+        Me.chkDealMarkToSave.Location = New System.Drawing.Point(690, 756)
+        Me.chkDealMarkToSave.Name = "chkDealMarkToSave"
+        Me.chkDealMarkToSave.Size = New System.Drawing.Size(16, 16)
+        Me.chkDealMarkToSave.TabIndex = 57
+        Me.chkDealMarkToSave.Visible = False
+        '
+        'cmdPrint
+        '
+        Me.cmdPrint.BackColor = System.Drawing.Color.White
+        Me.cmdPrint.ForeColor = System.Drawing.Color.SteelBlue
+        Me.cmdPrint.Location = New System.Drawing.Point(12, 784)
+        Me.cmdPrint.Name = "cmdPrint"
+        Me.cmdPrint.Size = New System.Drawing.Size(80, 24)
+        Me.cmdPrint.TabIndex = 58
+        Me.cmdPrint.Text = "Print..."
+        '
         'cmdSave
         '
         Me.cmdSave.BackColor = System.Drawing.Color.White
         Me.cmdSave.ForeColor = System.Drawing.Color.SteelBlue
-        Me.cmdSave.Location = New System.Drawing.Point(560, 552)
+        Me.cmdSave.Location = New System.Drawing.Point(560, 784)
         Me.cmdSave.Name = "cmdSave"
         Me.cmdSave.Size = New System.Drawing.Size(80, 24)
-        Me.cmdSave.TabIndex = 39
+        Me.cmdSave.TabIndex = 59
         Me.cmdSave.Text = "Save"
         '
         'cmdClose
         '
         Me.cmdClose.BackColor = System.Drawing.Color.White
         Me.cmdClose.ForeColor = System.Drawing.Color.SteelBlue
-        Me.cmdClose.Location = New System.Drawing.Point(652, 552)
+        Me.cmdClose.Location = New System.Drawing.Point(652, 784)
         Me.cmdClose.Name = "cmdClose"
         Me.cmdClose.Size = New System.Drawing.Size(80, 24)
-        Me.cmdClose.TabIndex = 40
+        Me.cmdClose.TabIndex = 60
         Me.cmdClose.Text = "Close"
         '
         'PropertyForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(744, 588)
+        Me.ClientSize = New System.Drawing.Size(744, 820)
         Me.Controls.Add(Me.BackPanel)
         Me.Name = "PropertyForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -456,6 +645,7 @@ Partial Class PropertyForm
         Me.BackPanel.ResumeLayout(False)
         CType(Me.gexRentRoll, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.gexExpenses, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gexDeals, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
@@ -498,6 +688,24 @@ Partial Class PropertyForm
     Friend WithEvents cmdReplacementReserves As SRCustomControls.SRButton
     Friend WithEvents txtReplacementReserve As SRCustomControls.SRTextBoxCurrency
     Friend WithEvents chkPropertyFinancialMarkToSave As SRCustomControls.SRCheckBox
+    Friend WithEvents lblDeals As SRCustomControls.SRLabel
+    Friend WithEvents gexDeals As Janus.Windows.GridEX.GridEX
+    Friend WithEvents lblDealName As SRCustomControls.SRLabel
+    Friend WithEvents txtDealName As SRCustomControls.SRTextBox
+    Friend WithEvents lblDealStatus As SRCustomControls.SRLabel
+    Friend WithEvents cmbDealStatus As SRCustomControls.SRUIComboBox
+    Friend WithEvents lblDealPrice As SRCustomControls.SRLabel
+    Friend WithEvents txtDealPrice As SRCustomControls.SRTextBoxCurrency
+    Friend WithEvents lblDealMainContact As SRCustomControls.SRLabel
+    Friend WithEvents cmbDealMainContact As SRCustomControls.SRUIComboBox
+    Friend WithEvents cmbDealType As SRCustomControls.SRUIComboBox
+    Friend WithEvents cmdNewDeal As SRCustomControls.SRButton
+    Friend WithEvents cmdOpenDeal As SRCustomControls.SRButton
+    Friend WithEvents cmdProcessingSchedule As SRCustomControls.SRButton
+    Friend WithEvents cmdActionPlan As SRCustomControls.SRButton
+    Friend WithEvents cmdStatusHistory As SRCustomControls.SRButton
+    Friend WithEvents chkDealMarkToSave As SRCustomControls.SRCheckBox
+    Friend WithEvents cmdPrint As SRCustomControls.SRButton
     Friend WithEvents cmdSave As SRCustomControls.SRButton
     Friend WithEvents cmdClose As SRCustomControls.SRButton
 End Class

@@ -3,7 +3,9 @@
 ''' expenses, other income, closing costs and replacement reserves. The rent roll, expense, income
 ''' and closing-cost collections are shown as tables; RentRollForm, ExpenseForm, AddIncomeForm,
 ''' ClosingCostsForm and ReplacementReservesForm edit copies of them and hand them back here. They
-''' are written to the property's collections only when the property is saved.
+''' are written to the property's collections only when the property is saved. The property's
+''' brokerage, financing and leasing deals are listed and edited here and saved with it; each opens
+''' in the deal window and has its processing schedule (ProcessingScheduleForm) and status history.
 ''' </summary>
 Partial Public Class PropertyForm
     Inherits SRCustomControls.SRForm
@@ -12,8 +14,8 @@ Partial Public Class PropertyForm
     Dim mUniqueCode As Integer
     Dim objProperty As SRBusinessLogic.SRBLProperty
     ''' <summary>
-    ''' The loaded property. Only its main row and the financial, rent roll, expense, income and
-    ''' closing-cost parts are loaded, so a save writes only those.
+    ''' The loaded property. Only its main row and the financial, rent roll, expense, income,
+    ''' closing-cost and transactions parts are loaded, so a save writes only those.
     ''' </summary>
     Public prop As ZallaLix.clsProperty
     Dim DataLoading As Boolean
@@ -33,6 +35,17 @@ Partial Public Class PropertyForm
     Dim ExpColCurrent As String
     Dim ExpColCurrent1 As String
     Dim ExpColCurrent2 As String
+    ''' <summary>
+    ''' The property's deals in the order gexDeals lists them (brokerage, financing, leasing); a
+    ''' row's Hidden_Index is the deal's place here.
+    ''' </summary>
+    Dim mDeals As New List(Of ZallaLix.clsDeal)
+    Dim DealsDataTable As DataTable
+    ''' <summary>
+    ''' The deal types (tblDealTypes) and each type's statuses (tblStatus), read once per window.
+    ''' </summary>
+    Dim dtDealTypes As DataTable
+    Dim DealStatusTables As New Dictionary(Of Integer, DataTable)
 #End Region
 
 #Region "Constructor"
@@ -82,6 +95,7 @@ Partial Public Class PropertyForm
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eExpense)
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eIncome)
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eClosingCosts)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eTransactions)
 
         RefreshAllContactCombos()
         txtFileAsName.Text = prop.PropertyFileAsName & ""
@@ -119,6 +133,8 @@ Partial Public Class PropertyForm
         txtTotalCurrentExpenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent)
         txtTotalCurrentMinus1Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent1)
         txtTotalCurrentMinus2Expenses.Value = SumColumn(ExpenseColDataTable, ExpColCurrent2)
+
+        ListDeals()
 
         chkPropertyFinancialMarkToSave.Checked = False
         DataLoading = False
@@ -420,16 +436,23 @@ Partial Public Class PropertyForm
 
 #Region "Methods called by the financial dialogs"
     ''' <summary>
-    ''' Refills dtContacts and the main contact combo after a contact was added or changed
-    ''' elsewhere (ContactForm, the rent roll and its import). The selected contact is kept.
+    ''' Refills dtContacts and the main contact combos (the property's and the deal's) after a
+    ''' contact was added or changed elsewhere (ContactForm, the rent roll and its import). The
+    ''' selected contacts are kept.
     ''' </summary>
     Public Sub RefreshAllContactCombos()
         Dim mABook As New SRBusinessLogic.SRBLAddressBook
         Dim selected As String = cmbMainContact.GetComboSelectionValue()
+        Dim wasLoading As Boolean = DataLoading
 
         dtContacts = mABook.GetContactsForUser(FenriLio.PublicVariables.IdsForAllContactsLists, ZallaLix.[Global].PublicVariables.CurrentUserContactInfo.UniqueCode, ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, "Value", "tblAddressBook.ABookFileAs", "Display", "", "", "tblAddressBook.ABookFileAs", False, False, 0, 0, "", "")
         cmbMainContact.FillComboboxWithDataTable(dtContacts.Copy, True, True)
         If selected <> "" Then cmbMainContact.SetComboSelectionValue(selected)
+        DataLoading = True
+        selected = cmbDealMainContact.GetComboSelectionValue()
+        cmbDealMainContact.FillComboboxWithDataTable(dtContacts.Copy, True, True)
+        cmbDealMainContact.SetComboSelectionValue(selected)
+        DataLoading = wasLoading
     End Sub
 
     ''' <summary>
@@ -486,7 +509,13 @@ Partial Public Class PropertyForm
         If Not objProperty.SaveProperty(prop) Then Return False
         chkPropertyFinancialMarkToSave.Checked = False
         cmdSave.Enabled = False
-        If ReloadForm Then LoadProperty()
+        TalneVioApp.MainForm.ReloadFolders(GetType(PropertiesFolder), GetType(PropertiesSubFolder), GetType(TransactionsFolder), GetType(TransactionsSubFolder))
+        If ReloadForm Then
+            ' The deal shown stays shown; a new one has its code now.
+            Dim shown As String = If(CurrentDeal() Is Nothing, "", CurrentDeal().DealUC)
+            LoadProperty()
+            [Global].Functions.GridEx.SetGridExSelection(gexDeals, "Hidden_DealUC", shown)
+        End If
         Return True
     End Function
 
@@ -546,6 +575,292 @@ Partial Public Class PropertyForm
 
     Private Sub cmdReplacementReserves_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplacementReserves.Click
         ReplacementReservesForm.OpenForm(Me, prop.PropertyFinancial, txtReplacementReserve)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the report wizard on this property.
+    ''' </summary>
+    Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+        Dim rc As New ZallaLix.clsReportCriteria
+
+        rc.reportMode = ZallaLix.clsReportCriteria.eReportMode.eProperty
+        rc.IndividualReportUC = mUniqueCode
+
+        Call frmReportWizard.OpenForIndividualReport(rc, False)
+    End Sub
+#End Region
+
+#Region "Deals"
+    ''' <summary>
+    ''' Lists the property's deals in gexDeals and shows the first; the deal types and the main
+    ''' contact list are filled the first time.
+    ''' </summary>
+    Private Sub ListDeals()
+        If dtDealTypes Is Nothing Then
+            dtDealTypes = GetDataTable("SELECT DealTypeUC AS Value, DealTypeDescription AS Display FROM tblDealTypes ORDER BY DealTypeUC", False)
+            cmbDealType.FillComboboxWithDataTable(dtDealTypes.Copy, False, False)
+            If dtDealTypes.Rows.Count > 0 Then cmbDealType.SetComboSelectionValue(CStr(dtDealTypes.Rows(0)("Value")))
+        End If
+
+        mDeals.Clear()
+        For Each d As ZallaLix.clsDeal In prop.DealBrokerageCollection
+            mDeals.Add(d)
+        Next
+        For Each d As ZallaLix.clsDeal In prop.DealFinancingCollection
+            mDeals.Add(d)
+        Next
+        For Each d As ZallaLix.clsDeal In prop.DealLeasingCollection
+            mDeals.Add(d)
+        Next
+
+        DealsDataTable = New DataTable("Deals")
+        DealsDataTable.Columns.Add("Hidden_Index", GetType(Integer))
+        DealsDataTable.Columns.Add("Hidden_DealUC", GetType(String))
+        DealsDataTable.Columns.Add("Type", GetType(String))
+        DealsDataTable.Columns.Add("Name", GetType(String))
+        DealsDataTable.Columns.Add("Status", GetType(String))
+        DealsDataTable.Columns.Add("Price", GetType(Decimal))
+        DealsDataTable.Columns.Add("Main Contact", GetType(String))
+        For i As Integer = 0 To mDeals.Count - 1
+            Dim row As DataRow = DealsDataTable.NewRow
+            row("Hidden_Index") = i
+            DealsDataTable.Rows.Add(row)
+            FillDealRow(row)
+        Next
+        DealsDataTable.AcceptChanges()
+        FillGridExWithDataTable(gexDeals, DealsDataTable, True, False, False, False, False, True)
+        If gexDeals.RowCount > 0 Then gexDeals.Row = 0
+        ShowDeal()
+    End Sub
+
+    Private Sub FillDealRow(ByVal row As DataRow)
+        Dim deal As ZallaLix.clsDeal = mDeals(CInt(row("Hidden_Index")))
+        row("Hidden_DealUC") = deal.DealUC
+        row("Type") = LookUp(dtDealTypes, deal.DealType_FK)
+        row("Name") = deal.DealName
+        row("Status") = LookUp(DealStatuses(deal), DealStatus(deal))
+        row("Price") = CDec(Val(DealPrice(deal) & ""))
+        row("Main Contact") = LookUp(dtContacts, DealMainContact(deal))
+    End Sub
+
+    Private Shared Function LookUp(ByVal dt As DataTable, ByVal value As String) As String
+        For Each row As DataRow In dt.Rows
+            If (row("Value") & "") = (value & "") AndAlso (value & "") <> "" Then Return row("Display") & ""
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The deal of the current row of gexDeals, or Nothing.
+    ''' </summary>
+    Private Function CurrentDeal() As ZallaLix.clsDeal
+        Dim index As String = [Global].Functions.GridEx.GetSelectedCellValue(gexDeals, "Hidden_Index", False, False)
+        If index = "" OrElse CInt(index) >= mDeals.Count Then Return Nothing
+        Return mDeals(CInt(index))
+    End Function
+
+    ''' <summary>
+    ''' Shows the current deal in the deal fields; a deal not yet saved has no window or status
+    ''' history yet.
+    ''' </summary>
+    Private Sub ShowDeal()
+        Dim deal As ZallaLix.clsDeal = CurrentDeal()
+        Dim wasLoading As Boolean = DataLoading
+
+        DataLoading = True
+        txtDealName.Enabled = deal IsNot Nothing
+        cmbDealStatus.Enabled = deal IsNot Nothing
+        txtDealPrice.Enabled = deal IsNot Nothing
+        cmbDealMainContact.Enabled = deal IsNot Nothing
+        cmdProcessingSchedule.Enabled = deal IsNot Nothing
+        cmdActionPlan.Enabled = deal IsNot Nothing
+        cmdOpenDeal.Enabled = deal IsNot Nothing AndAlso Val(deal.DealUC & "") <> 0
+        cmdStatusHistory.Enabled = deal IsNot Nothing AndAlso Val(deal.DealUC & "") <> 0
+        If deal Is Nothing Then
+            txtDealName.Text = ""
+            cmbDealStatus.FillComboboxWithDataTable(New DataTable, False, False)
+            txtDealPrice.Value = 0D
+            cmbDealMainContact.SetComboSelectionValue("")
+        Else
+            txtDealName.Text = deal.DealName & ""
+            cmbDealStatus.FillComboboxWithDataTable(DealStatuses(deal).Copy, False, True)
+            cmbDealStatus.SetComboSelectionValue(DealStatus(deal) & "")
+            Select Case CInt(Val(deal.DealType_FK & ""))
+                Case FenriLio.Enums.eDealTypes.eFinancingDeal
+                    lblDealPrice.Text = "Loan Amount"
+                Case FenriLio.Enums.eDealTypes.eLeasingDeal
+                    lblDealPrice.Text = "Monthly Rent"
+                Case Else
+                    lblDealPrice.Text = "Asking Price"
+            End Select
+            txtDealPrice.Value = CDec(Val(DealPrice(deal) & ""))
+            cmbDealMainContact.SetComboSelectionValue(DealMainContact(deal))
+        End If
+        DataLoading = wasLoading
+    End Sub
+
+    Private Sub gexDeals_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles gexDeals.SelectionChanged
+        If Not DataLoading Then ShowDeal()
+    End Sub
+
+    ''' <summary>
+    ''' The statuses a deal of this type may have (tblStatus: FinancingDeal, BrokerageDeal,
+    ''' LeasingDeal), as Value and Display.
+    ''' </summary>
+    Private Function DealStatuses(ByVal deal As ZallaLix.clsDeal) As DataTable
+        Dim dealType As Integer = CInt(Val(deal.DealType_FK & ""))
+        Dim statusType As String = "BrokerageDeal"
+
+        If Not DealStatusTables.ContainsKey(dealType) Then
+            If dealType = FenriLio.Enums.eDealTypes.eFinancingDeal Then statusType = "FinancingDeal"
+            If dealType = FenriLio.Enums.eDealTypes.eLeasingDeal Then statusType = "LeasingDeal"
+            DealStatusTables(dealType) = GetDataTable("SELECT StatusUC AS Value, StatusDescription AS Display FROM tblStatus WHERE StatusType = '" & statusType & "' ORDER BY StatusOrder", False)
+        End If
+        Return DealStatusTables(dealType)
+    End Function
+
+    ''' <summary>
+    ''' The status, price and processing schedule each kind of deal keeps under its own names: the
+    ''' asking price of a brokerage deal, the loan amount of a financing deal, the monthly rent of a
+    ''' leasing deal.
+    ''' </summary>
+    Private Shared Function DealStatus(ByVal deal As ZallaLix.clsDeal) As String
+        If TypeOf deal Is ZallaLix.clsDealFinancing Then Return CType(deal, ZallaLix.clsDealFinancing).DealFinancingStatusUC_FK
+        If TypeOf deal Is ZallaLix.clsDealLeasing Then Return CType(deal, ZallaLix.clsDealLeasing).DealLeasingStatusUC_FK
+        Return CType(deal, ZallaLix.clsDealBrokerage).DealBrokerageStatusUC_FK
+    End Function
+
+    Private Shared Function DealPrice(ByVal deal As ZallaLix.clsDeal) As String
+        If TypeOf deal Is ZallaLix.clsDealFinancing Then Return CType(deal, ZallaLix.clsDealFinancing).DealFinancingLoanAmount
+        If TypeOf deal Is ZallaLix.clsDealLeasing Then Return CType(deal, ZallaLix.clsDealLeasing).DealLeasingPriceMonthly
+        Return CType(deal, ZallaLix.clsDealBrokerage).DealBrokerageAskingPrice
+    End Function
+
+    Private Shared Function DealProcSchedules(ByVal deal As ZallaLix.clsDeal) As ZallaLix.clsDealProcScheduleCollection
+        If TypeOf deal Is ZallaLix.clsDealFinancing Then Return CType(deal, ZallaLix.clsDealFinancing).DealProcScheduleCollection
+        If TypeOf deal Is ZallaLix.clsDealLeasing Then Return CType(deal, ZallaLix.clsDealLeasing).DealProcScheduleCollection
+        Return CType(deal, ZallaLix.clsDealBrokerage).DealProcScheduleCollection
+    End Function
+
+    Private Shared Function DealMainContact(ByVal deal As ZallaLix.clsDeal) As String
+        For i As Integer = 0 To deal.DealRelatedContactCollection.Count - 1
+            If deal.DealRelatedContactCollection(i).DealRelatedContactsIsMain Then Return deal.DealRelatedContactCollection(i).DealRelatedContactsABookUC_FK & ""
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Writes the deal fields to the current deal, marks it to be saved with the property (as
+    ''' modified by the current user) and shows it in its row.
+    ''' </summary>
+    Private Sub DealDataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDealName.TextChanged, cmbDealStatus.SelectedValueChanged, txtDealPrice.TextChanged, cmbDealMainContact.SelectedValueChanged
+        Dim deal As ZallaLix.clsDeal = CurrentDeal()
+        If DataLoading OrElse deal Is Nothing Then Exit Sub
+        Dim status As String = cmbDealStatus.GetComboSelectionValue()
+        Dim price As String = txtDealPrice.Value & ""
+        Dim contact As String = cmbDealMainContact.GetComboSelectionValue()
+        Dim modified As String = FenriLio.Functions.Dates.GetNow("")
+
+        deal.DealName = txtDealName.Text
+        If TypeOf deal Is ZallaLix.clsDealFinancing Then
+            With CType(deal, ZallaLix.clsDealFinancing)
+                .DealFinancingStatusUC_FK = status
+                .DealFinancingLoanAmount = price
+                .DealFinancingWhoModifiedUserLogin_FK = FenriLio.PublicVariables.CurrentUserID
+                .DealFinancingDateTimeModified = modified
+                .MarkToSave = True
+            End With
+        ElseIf TypeOf deal Is ZallaLix.clsDealLeasing Then
+            With CType(deal, ZallaLix.clsDealLeasing)
+                .DealLeasingStatusUC_FK = status
+                .DealLeasingPriceMonthly = price
+                .DealLeasingWhoModifiedUserLogin_FK = FenriLio.PublicVariables.CurrentUserID
+                .DealLeasingDateTimeModified = modified
+                .MarkToSave = True
+            End With
+        Else
+            With CType(deal, ZallaLix.clsDealBrokerage)
+                .DealBrokerageStatusUC_FK = status
+                .DealBrokerageAskingPrice = price
+                .DealBrokerageWhoModifiedUserLogin_FK = FenriLio.PublicVariables.CurrentUserID
+                .DealBrokerageDateTimeModified = modified
+                .MarkToSave = True
+            End With
+        End If
+        ' The main contact is the one related contact marked main.
+        For i As Integer = deal.DealRelatedContactCollection.Count - 1 To 0 Step -1
+            If deal.DealRelatedContactCollection(i).DealRelatedContactsIsMain Then deal.DealRelatedContactCollection.RemoveAt(i)
+        Next
+        If Val(contact) <> 0 Then deal.DealRelatedContactCollection.Add(New ZallaLix.clsDealRelatedContact With {.DealRelatedContactsABookUC_FK = contact, .DealRelatedContactsIsMain = True})
+
+        For Each row As DataRow In DealsDataTable.Rows
+            If mDeals(CInt(row("Hidden_Index"))) Is deal Then FillDealRow(row)
+        Next
+        cmdSave.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Adds a deal of the type chosen beside the button, entered by the current user; it is named,
+    ''' numbered and saved with the property.
+    ''' </summary>
+    Private Sub cmdNewDeal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNewDeal.Click
+        Dim deal As ZallaLix.clsDeal
+        Dim entered As String = FenriLio.Functions.Dates.GetNow("")
+        Dim user As String = FenriLio.PublicVariables.CurrentUserID
+
+        Select Case CInt(Val(cmbDealType.GetComboSelectionValue() & ""))
+            Case FenriLio.Enums.eDealTypes.eBrokerageDeal
+                deal = New ZallaLix.clsDealBrokerage With {.DealBrokeragePropertyUC_FK = prop.PropertyUC, .DealBrokerageWhoEnteredUserLogin_FK = user, .DealBrokerageDateTimeEntered = entered, .MarkToSave = True}
+                prop.DealBrokerageCollection.Add(deal)
+            Case FenriLio.Enums.eDealTypes.eFinancingDeal
+                deal = New ZallaLix.clsDealFinancing With {.DealFinancingPropertyUC_FK = prop.PropertyUC, .DealFinancingWhoEnteredUserLogin_FK = user, .DealFinancingDateTimeEntered = entered, .MarkToSave = True}
+                prop.DealFinancingCollection.Add(deal)
+            Case FenriLio.Enums.eDealTypes.eLeasingDeal
+                deal = New ZallaLix.clsDealLeasing With {.DealLeasingPropertyUC_FK = prop.PropertyUC, .DealLeasingWhoEnteredUserLogin_FK = user, .DealLeasingDateTimeEntered = entered, .MarkToSave = True}
+                prop.DealLeasingCollection.Add(deal)
+            Case Else
+                [Global].MsgBoxes.MissingInfo("a deal type")
+                Exit Sub
+        End Select
+        deal.DealType_FK = cmbDealType.GetComboSelectionValue()
+        deal.PropertyUC_FK = prop.PropertyUC
+
+        ListDeals()
+        gexDeals.Row = mDeals.IndexOf(deal)
+        ShowDeal()
+        cmdSave.Enabled = True
+        txtDealName.Focus()
+    End Sub
+
+    Private Sub cmdOpenDeal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpenDeal.Click
+        Dim deal As ZallaLix.clsDeal = CurrentDeal()
+        If deal IsNot Nothing AndAlso Val(deal.DealUC & "") <> 0 Then TransactionForm.OpenForm(CLng(deal.DealUC), False)
+    End Sub
+
+    ''' <summary>
+    ''' The deal's processing schedule, or the same as its action plan; the schedule is saved with
+    ''' its deal, so the deal is saved with the property from now on.
+    ''' </summary>
+    Private Sub cmdProcessingSchedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcessingSchedule.Click, cmdActionPlan.Click
+        Dim deal As ZallaLix.clsDeal = CurrentDeal()
+        If deal Is Nothing Then Exit Sub
+        If TypeOf deal Is ZallaLix.clsDealFinancing Then CType(deal, ZallaLix.clsDealFinancing).MarkToSave = True
+        If TypeOf deal Is ZallaLix.clsDealLeasing Then CType(deal, ZallaLix.clsDealLeasing).MarkToSave = True
+        If TypeOf deal Is ZallaLix.clsDealBrokerage Then CType(deal, ZallaLix.clsDealBrokerage).MarkToSave = True
+        chkDealMarkToSave.Checked = False
+        ProcessingScheduleForm.OpenForDealProcScheduleObject(Me, DealProcSchedules(deal), CType(CInt(Val(deal.DealType_FK & "")), FenriLio.Enums.eDealTypes), sender Is cmdActionPlan, chkDealMarkToSave)
+    End Sub
+
+    ''' <summary>
+    ''' Ticked by the processing schedule as it is changed: the property has something to save.
+    ''' </summary>
+    Private Sub chkDealMarkToSave_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDealMarkToSave.CheckedChanged
+        If chkDealMarkToSave.Checked Then cmdSave.Enabled = True
+    End Sub
+
+    Private Sub cmdStatusHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStatusHistory.Click
+        Dim deal As ZallaLix.clsDeal = CurrentDeal()
+        If deal IsNot Nothing AndAlso Val(deal.DealUC & "") <> 0 Then Call (New frmStatusHistory).OpenForm(CLng(deal.DealUC), CLng(Val(deal.DealType_FK & "")))
     End Sub
 #End Region
 

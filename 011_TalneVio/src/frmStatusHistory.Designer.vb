@@ -2,6 +2,9 @@ Partial Class frmStatusHistory
 
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' As SRForm's: Close ends the dialog by Dispose alone, which under Mono would leave the property
+        ' window under it disabled; still shown modally, it is closed first.
+        If disposing AndAlso Me.Modal AndAlso Me.Visible Then Me.Close()
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()

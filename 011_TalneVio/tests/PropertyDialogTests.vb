@@ -11,7 +11,7 @@ Public Class PropertyDialogTests
     End Function
 
     ' A cell of a list typed into as a user does (the cell made current, its edit written), by the column's key.
-    Private Shared Sub TypeInto(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String)
+    Friend Shared Sub TypeInto(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String)
         Dim view As DataGridView = CType(list, Control).Controls.OfType(Of DataGridView)().Single()
         view.CurrentCell = view(column, row)
         view(column, row).Value = text
