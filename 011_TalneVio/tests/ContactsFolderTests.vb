@@ -192,7 +192,7 @@ Public Class ContactsFolderTests
 
     ' The reading pane shows the list's current contact in its layout from the first one on: a person's
     ' full name, the phones of the default layout under their names, the e-mail and the File As; a
-    ' company's name as its File As.
+    ' company's name as its File As; a contact saved in its window stays in the pane.
     <Fact>
     Public Sub TheReadingPaneShowsTheCurrentContact()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -211,6 +211,11 @@ Public Class ContactsFolderTests
                      {entityType(), shown("txtFullName"), shown("lblPhone1"), shown("lblPhone2"), shown("lblPhone3"), shown("txtPhone3"), shown("txtEmail"), shown("cmbFileAs")})
         grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(companyUC)).Position
         Assert.Equal({"2", "Pane Co " & userID}, {entityType(), shown("cmbFileAs")})
+        ' saved in its window, the person is listed again and shown in the pane
+        Dim f As ContactForm = OpenFromTheList(main, personUC)
+        Assert.True(f.SaveContactInfo())
+        f.Close()
+        Assert.Equal("Rae R" & userID, shown("txtFullName"))
     End Sub
 
     ' Runs an action while each dialog of a type in drive is handed, once, to its action (posted, as a

@@ -168,6 +168,8 @@ namespace Janus.Windows.GridEX
             if (list is IBindingList bl) bl.ListChanged += List_ListChanged;
             if (list != null && rootTable.Columns.Count == 0) RetrieveStructure();
             else Refetch();
+            // The new list's position follows the current record, also when the rebind leaves the current row as it was.
+            PushPosition();
         }
 
         private void List_ListChanged(object sender, ListChangedEventArgs e)
