@@ -584,6 +584,7 @@ Partial Public Class PropertyForm
         Dim rc As New ZallaLix.clsReportCriteria
 
         rc.reportMode = ZallaLix.clsReportCriteria.eReportMode.eProperty
+        rc.reportType = ZallaLix.clsReportCriteria.eReportType.eLong
         rc.IndividualReportUC = mUniqueCode
 
         Call frmReportWizard.OpenForIndividualReport(rc, False)

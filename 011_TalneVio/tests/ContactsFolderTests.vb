@@ -220,7 +220,7 @@ Public Class ContactsFolderTests
 
     ' Runs an action while each dialog of a type in drive is handed, once, to its action (posted, as a
     ' user's click); what an action throws fails the run (its dialog is closed).
-    Private Shared Sub Driving(ByVal drive As Dictionary(Of Type, Action(Of Form)), ByVal run As Action)
+    Friend Shared Sub Driving(ByVal drive As Dictionary(Of Type, Action(Of Form)), ByVal run As Action)
         Dim done As New HashSet(Of Form), failed As New List(Of String)
         Dim driver As New Timer With {.Interval = 300}
         AddHandler driver.Tick, Sub()
@@ -248,7 +248,7 @@ Public Class ContactsFolderTests
     End Sub
 
     ' The texts of the grids a window shows.
-    Private Shared Function GridTexts(ByVal c As Control) As List(Of String)
+    Friend Shared Function GridTexts(ByVal c As Control) As List(Of String)
         Dim texts As New List(Of String)
         If TypeOf c Is DataGridView Then
             Dim grid As DataGridView = CType(c, DataGridView)

@@ -217,4 +217,25 @@ Public Class PropertyDealTests
         Assert.Equal({"Due Diligence,Appraisal Date", "2"}, seen)
     End Sub
 
+    ' The property window's Print opens the report wizard on the property, and its Finish shows the property's
+    ' long report in the report viewer.
+    <Fact>
+    Public Sub ThePropertyWindowsPrintShowsThePropertysReport()
+        WindowsOpenTests.LogIn()
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Print test " & Guid.NewGuid.ToString("N")}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        MainWindowOn(Function(root) root.PropertiesFolder)
+        PropertyForm.OpenForm(CLng(prop.PropertyUC))
+        Dim f As PropertyForm = Application.OpenForms.OfType(Of PropertyForm)().Single()
+        Dim shown As New List(Of String)
+        ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(wizard) EventHandlerTests.Click(wizard, "cmdNext")},
+            {GetType(frmReportViewer), Sub(viewer)
+                                           shown.AddRange(ContactsFolderTests.GridTexts(viewer))
+                                           viewer.Close()
+                                       End Sub}},
+            Sub() EventHandlerTests.Click(f, "cmdPrint"))
+        Assert.Contains(prop.PropertyFileAsName, shown)
+        f.Close()
+    End Sub
 End Class
