@@ -710,12 +710,12 @@ Partial Public Class PropertyForm
     ''' </summary>
     Private Function DealStatuses(ByVal deal As ZallaLix.clsDeal) As DataTable
         Dim dealType As Integer = CInt(Val(deal.DealType_FK & ""))
-        Dim statusType As String = "BrokerageDeal"
+        Dim statuses As String = frmAutoStatus.BrokerageStatuses
 
         If Not DealStatusTables.ContainsKey(dealType) Then
-            If dealType = FenriLio.Enums.eDealTypes.eFinancingDeal Then statusType = "FinancingDeal"
-            If dealType = FenriLio.Enums.eDealTypes.eLeasingDeal Then statusType = "LeasingDeal"
-            DealStatusTables(dealType) = GetDataTable("SELECT StatusUC AS Value, StatusDescription AS Display FROM tblStatus WHERE StatusType = '" & statusType & "' ORDER BY StatusOrder", False)
+            If dealType = FenriLio.Enums.eDealTypes.eFinancingDeal Then statuses = frmAutoStatus.FinancingStatuses
+            If dealType = FenriLio.Enums.eDealTypes.eLeasingDeal Then statuses = frmAutoStatus.LeasingStatuses
+            DealStatusTables(dealType) = GetDataTable(statuses, False)
         End If
         Return DealStatusTables(dealType)
     End Function

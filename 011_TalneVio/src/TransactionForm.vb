@@ -190,7 +190,7 @@ Partial Public Class TransactionForm
     ''' and the deal creator and direct or brokerage values of the deal's type.
     ''' </summary>
     Private Sub ShowDealFields()
-        Dim statusType As String
+        Dim statuses As String
         Dim status, price, dealdate, creator, direct As String
         Dim firstCreator As Integer
 
@@ -200,7 +200,7 @@ Partial Public Class TransactionForm
                     status = .DealFinancingStatusUC_FK : price = .DealFinancingLoanAmount : dealdate = .DealFinancingExpectedClosingDate
                     creator = .DealFinancingDealCreatorUC_FK : direct = .DealFinancingDirectOrBrokerage
                 End With
-                statusType = "FinancingDeal" : lblPrice.Text = "Loan Amount" : lblDate.Text = "Expected Closing"
+                statuses = frmAutoStatus.FinancingStatuses : lblPrice.Text = "Loan Amount" : lblDate.Text = "Expected Closing"
                 firstCreator = Enums.eDealCreators.eFinancingDealBorrower
                 pgItems.Text = "Quotes"
             Case FenriLio.Enums.eDealTypes.eLeasingDeal
@@ -208,7 +208,7 @@ Partial Public Class TransactionForm
                     status = .DealLeasingStatusUC_FK : price = .DealLeasingPriceMonthly : dealdate = .DealLeasingAvailability
                     creator = .DealLeasingDealCreatorUC_FK : direct = .DealLeasingDirectOrBrokerage
                 End With
-                statusType = "LeasingDeal" : lblPrice.Text = "Monthly Rent" : lblDate.Text = "Availability"
+                statuses = frmAutoStatus.LeasingStatuses : lblPrice.Text = "Monthly Rent" : lblDate.Text = "Availability"
                 firstCreator = Enums.eDealCreators.eLeasingDealBroker
                 pgItems.Text = "Offers"
             Case Else
@@ -216,13 +216,13 @@ Partial Public Class TransactionForm
                     status = .DealBrokerageStatusUC_FK : price = .DealBrokerageAskingPrice : dealdate = .DealBrokerageExpectedClosingDate
                     creator = .DealBrokerageDealCreatorUC_FK : direct = .DealBrokerageDirectOrBrokerage
                 End With
-                statusType = "BrokerageDeal" : lblPrice.Text = "Asking Price" : lblDate.Text = "Expected Closing"
+                statuses = frmAutoStatus.BrokerageStatuses : lblPrice.Text = "Asking Price" : lblDate.Text = "Expected Closing"
                 firstCreator = Enums.eDealCreators.eBrokerageDealBroker
                 pgItems.Text = "Bids"
         End Select
         cmdSelectItem.Text = "Select"
 
-        Functions.ComboBox.FillComboboxWithSql(cmbStatus, "SELECT StatusUC AS Value, StatusDescription AS Display FROM tblStatus WHERE StatusType = '" & statusType & "' ORDER BY StatusOrder", False, False)
+        Functions.ComboBox.FillComboboxWithSql(cmbStatus, statuses, False, False)
         Functions.ComboBox.SetComboSelectionValue(cmbStatus, status & "")
         If price & "" = "" Then txtPrice.Value = DBNull.Value Else txtPrice.Value = CDec(Val(price))
         If IsDate(dealdate) Then txtDate.Value = CDate(dealdate) Else txtDate.Text = ""

@@ -14,9 +14,9 @@ Public Class frmAutoStatus
     ''' </summary>
     Private Admin As New clsAdmin
 
-    Private Const BrokerageStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'BrokerageDeal' ORDER BY StatusOrder"
-    Private Const FinancingStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'FinancingDeal' ORDER BY StatusOrder"
-    Private Const LeasingStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'LeasingDeal' ORDER BY StatusOrder"
+    Friend Const BrokerageStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'BrokerageDeal' ORDER BY StatusOrder"
+    Friend Const FinancingStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'FinancingDeal' ORDER BY StatusOrder"
+    Friend Const LeasingStatuses As String = "SELECT StatusUC as Value, StatusDescription as Display FROM tblStatus WHERE StatusType = 'LeasingDeal' ORDER BY StatusOrder"
 
     Public Sub New()
         MyBase.New()
