@@ -57,6 +57,10 @@ INSERT INTO tblActivityTypes (ActivityTypeDescription) VALUES ('Meeting');
 INSERT INTO tblActivityTypes (ActivityTypeDescription) VALUES ('E-mail');
 INSERT INTO tblActivityTypes (ActivityTypeDescription) VALUES ('Letter');
 GO
+-- A lead's response statuses: the My Leads response window offers those shown for its Follow Up, or for its Return.
+INSERT INTO tblLeadResponseStatus (LeadResponseStatusUC, LeadResponseStatus, LeadResponseStatusShowForFollowUp, LeadResponseStatusShowForReturn, ReturnOnResponse) VALUES (1, 'Follow Up', '1', '0', '0');
+INSERT INTO tblLeadResponseStatus (LeadResponseStatusUC, LeadResponseStatus, LeadResponseStatusShowForFollowUp, LeadResponseStatusShowForReturn, ReturnOnResponse) VALUES (2, 'Return', '0', '1', '1');
+GO
 -- The events of a deal's processing schedule and of an action plan, as the program's database update names them when
 -- it turns the old schedule's dates into events (SYSATRADatabaseUpdates).
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Due Diligence');

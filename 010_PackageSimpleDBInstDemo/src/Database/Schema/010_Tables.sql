@@ -1298,7 +1298,8 @@ CREATE TABLE [dbo].[tblLeads] (
 	[LeadAssignmentStatusUC_FK] int NULL,
 	[LeadABookUC_FK] int NULL,
 	[LeadStatus] varchar(255) NULL,
-	[LeadStatusUC] int NULL
+	[LeadStatusUC] int NULL,
+	[LeadIsDeleted] bit NULL DEFAULT 0
 )
 GO
 

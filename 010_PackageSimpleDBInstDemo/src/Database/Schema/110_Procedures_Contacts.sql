@@ -1641,16 +1641,13 @@ UPDATE tblAddressBook SET ABookDeleted = 1 WHERE ABookUniqueCode = @ABookUniqueC
 DELETE FROM tblABookRelatedUsers WHERE ABookUC_FK = @ABookUniqueCode
 GO
 
--- The contacts that share their file-as name, their first and last name or their e-mail with another contact, with
--- what they share (Duplicate); Main is for the user to tick, Owner is the contact's owning user.
+-- The contacts that share their file-as name, their first and last name or their e-mail with another contact, in the
+-- columns of the duplicate list's searches: Duplicate and Main are for the user to tick, Owner is the contact's owning
+-- user, Hidden_UserUC marks a contact that is a user's own entry; those that share a file-as name follow each other.
 CREATE PROCEDURE usp_DuplicateContactScan
 AS
 SELECT AB.ABookUniqueCode AS Hidden_ABookUniqueCode,
-	CASE WHEN EXISTS (SELECT * FROM tblAddressBook D WHERE ISNULL(D.ABookDeleted, 0) = 0 AND D.ABookUniqueCode <> AB.ABookUniqueCode
-			AND D.ABookFileAs = AB.ABookFileAs) THEN AB.ABookFileAs
-		WHEN EXISTS (SELECT * FROM tblAddressBook D WHERE ISNULL(D.ABookDeleted, 0) = 0 AND D.ABookUniqueCode <> AB.ABookUniqueCode
-			AND D.ABookFirstName = AB.ABookFirstName AND D.ABookLastName = AB.ABookLastName) THEN AB.ABookFirstName + ' ' + AB.ABookLastName
-		ELSE AB.Email1 END AS [Duplicate],
+	CAST(0 AS bit) AS [Duplicate],
 	CAST(0 AS bit) AS [Main],
 	ET.ABookEntityTypeName AS [Type],
 	AB.ABookFirstName AS [First Name],
@@ -1658,8 +1655,7 @@ SELECT AB.ABookUniqueCode AS Hidden_ABookUniqueCode,
 	AB.ABookCompanyName AS [Company Name],
 	AB.ABookEnterDTStamp AS [Date Entered],
 	(SELECT TOP 1 RU.UserID_FK FROM tblABookRelatedUsers RU WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND RU.UserIsOwner = 1) AS [Owner],
-	(SELECT TOP 1 US.ABookUniqueCode_FK FROM tblABookRelatedUsers RU INNER JOIN tblUserSecurity US ON US.UserID = RU.UserID_FK
-		WHERE RU.ABookUC_FK = AB.ABookUniqueCode AND RU.UserIsOwner = 1) AS Hidden_UserUC
+	(SELECT TOP 1 US.ABookUniqueCode_FK FROM tblUserSecurity US WHERE US.ABookUniqueCode_FK = AB.ABookUniqueCode) AS Hidden_UserUC
 FROM tblAddressBook AB
 LEFT JOIN tblABookEntityType ET ON ET.ABookEntityTypeUC = AB.ABookEntityTypeUC_FK
 WHERE ISNULL(AB.ABookDeleted, 0) = 0
@@ -1667,7 +1663,7 @@ WHERE ISNULL(AB.ABookDeleted, 0) = 0
 		AND ((ISNULL(AB.ABookFileAs, '') <> '' AND D.ABookFileAs = AB.ABookFileAs)
 			OR (ISNULL(AB.ABookFirstName, '') <> '' AND ISNULL(AB.ABookLastName, '') <> '' AND D.ABookFirstName = AB.ABookFirstName AND D.ABookLastName = AB.ABookLastName)
 			OR (ISNULL(AB.Email1, '') <> '' AND D.Email1 = AB.Email1)))
-ORDER BY [Duplicate], AB.ABookEnterDTStamp
+ORDER BY AB.ABookFileAs, AB.ABookEnterDTStamp
 GO
 
 CREATE PROCEDURE usp_GetContactLocations

@@ -1,0 +1,117 @@
+Imports Xunit
+
+''' <summary>
+''' The Tools menu's duplicate contacts and leads windows as the main window opens them (issue 49): the
+''' duplicate scan, the lead assignment's Get Count and Assign, My Leads' response.
+''' </summary>
+Public Class ToolsLeadsTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
+        If TalneVioApp.MainForm IsNot Nothing Then TalneVioApp.MainForm.Dispose()
+    End Sub
+
+    ' Runs a Tools menu command with its dialogs driven; what fails in them fails the test.
+    Private Shared Sub RunTool(ByVal path() As String, ByVal drive As Dictionary(Of Type, Action(Of Form)), Optional ByVal messages As List(Of String) = Nothing)
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {{path.Last, Sub() CommandTests.MenuItem(path).PerformClick()}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+    End Sub
+
+    ' Tools > Duplicate Contacts > Duplicate Scan lists two contacts of the same name, their Duplicate
+    ' and Main boxes unticked.
+    <Fact>
+    Public Sub TheDuplicateScanListsTwoContactsOfTheSameName()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim codes As New List(Of String)
+        For i As Integer = 1 To 2
+            codes.Add(CStr(book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Lee", .LastName = "Kim" & userID, .FileAs = "Kim" & userID & ", Lee", .WhoEntered = userID})))
+        Next
+        ContactsFolderTests.ContactsFolder()
+        Dim listed As New List(Of String)
+        RunTool({"&Tools", "Duplicate Contacts"}, New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(DuplicateContactList), Sub(f)
+                                                EventHandlerTests.Click(f, "cmdDuplicateScan")
+                                                For Each row As DataRow In CType(f, DuplicateContactList).ContactsDataTable.Rows
+                                                    If codes.Contains(CStr(row("Hidden_ABookUniqueCode"))) Then listed.Add(String.Join("|", row("First Name"), row("Last Name"), row("Duplicate"), row("Main")))
+                                                Next
+                                                f.Close()
+                                            End Sub}})
+        Assert.Equal({"Lee|Kim" & userID & "|False|False", "Lee|Kim" & userID & "|False|False"}, listed)
+    End Sub
+
+    ' Two contacts of a new import batch put in as leads, as the Excel import puts them in (never assigned);
+    ' the Basic demo offers no way to make one. Their lead codes.
+    Private Shared Function NewLeads(ByVal userID As String, ByRef batch As Integer) As List(Of Integer)
+        Dim imported As New ZallaLix.clsImportBatch With {.ImportBatchUC = "0", .ImportBatchTableUC_FK = "17", .ImportBatchName = "Leads " & userID}
+        Assert.True((New SRBusinessLogic.SRBLImportBatch).SaveImportBatch(imported))
+        batch = CInt(imported.ImportBatchUC)
+        Dim leads As New List(Of Integer)
+        For Each first As String In {"Ann", "Bob"}
+            Dim contact As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = first, .LastName = "Lead" & userID,
+                .FileAs = "Lead" & userID & ", " & first, .ABookImportBatchUC_FK = CStr(batch), .WhoEntered = userID})
+            leads.Add((New SRBusinessLogic.SRBLLeads).SaveLead(New ZallaLix.clsLead With {.LeadABookUC_FK = contact, .LeadAssignmentStatusUC = 2}))
+        Next
+        Return leads
+    End Function
+
+    ' Tools > Assign Leads: Get Count counts a batch's never assigned leads, and Assign gives them to the user
+    ' chosen by Users.
+    <Fact>
+    Public Sub AssignLeadsCountsAndAssignsABatchsLeads()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim batch As Integer
+        Dim leads As List(Of Integer) = NewLeads(userID, batch)
+        ContactsFolderTests.ContactsFolder()
+        Dim messages As New List(Of String)
+        RunTool({"&Tools", "Assign Leads"}, New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(LeadAssignmentForm), Sub(f)
+                                              Dim bar As ToolStripItemCollection = CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items
+                                              TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(EventHandlerTests.Member(f, "cmbBatchName"), CStr(batch))
+                                              CommandTests.Item(bar, "Get Count").PerformClick()
+                                              EventHandlerTests.Click(f, "cmdUsers")
+                                              EventHandlerTests.Member(f, "txtUserLimit").Text = "5"
+                                              CommandTests.Item(bar, "Assign").PerformClick()
+                                              f.Close()
+                                          End Sub},
+            {GetType(frmChoose), Sub(f)
+                                     Dim all As DataTable = CType(EventHandlerTests.Member(f, "FullDataSet"), DataTable)
+                                     CType(EventHandlerTests.Member(f, "gexAll"), Janus.Windows.GridEX.GridEX).Row = all.Rows.IndexOf(all.Select("Value = '" & userID & "'")(0))
+                                     EventHandlerTests.Click(f, "cmdAdd")
+                                     EventHandlerTests.Click(f, "cmdOK")
+                                 End Sub}}, messages)
+        Assert.Equal({"There are 2 leads in the system that meet your criteria.", "Leads have been assigned.  Would you like to view the log?"}, messages)
+        For Each uc As Integer In leads
+            Dim lead As ZallaLix.clsLead = (New SRBusinessLogic.SRBLLeads).GetLead(uc)
+            Assert.Equal(userID, lead.LeadUserID_FK)
+        Next
+    End Sub
+
+    ' Tools > My Leads: a lead of the user's is listed; its Return offers the return statuses, and the one
+    ' chosen is saved with the lead, which goes back unassigned.
+    <Fact>
+    Public Sub MyLeadsReturnSavesTheResponse()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim uc As Integer = NewLeads(userID, 0)(0)
+        Call (New SRBusinessLogic.SRBLLeads).AssignLeads(New ZallaLix.clsLead With {.LeadUC = uc, .LeadUserID_FK = userID, .LeadAssignmentStatusUC = 1})
+        ContactsFolderTests.ContactsFolder()
+        Dim offered As New List(Of String)
+        RunTool({"&Tools", "My Leads"}, New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(LeadsForm), Sub(f)
+                                     EventHandlerTests.Click(f, "cmdReturn")
+                                     f.Close()
+                                 End Sub},
+            {GetType(frmLeadResponse), Sub(f)
+                                           Dim status As ComboBox = EventHandlerTests.Member(f, "cmbStatus")
+                                           offered.AddRange(status.Items.Cast(Of Object).Select(Function(i) status.GetItemText(i)))
+                                           status.SelectedIndex = 0
+                                           EventHandlerTests.Member(f, "txtNote").Text = "Not interested"
+                                           EventHandlerTests.Click(f, "cmdSave")
+                                       End Sub}})
+        Assert.Equal({"Return"}, offered)
+        Assert.Equal("Return", (New SRBusinessLogic.SRBLLeads).GetLead(uc).LeadResponseStatus)
+        Assert.Equal(2, CInt(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT LeadAssignmentStatusUC_FK FROM tblLeads WHERE LeadUC = " & uc)))
+    End Sub
+
+End Class
