@@ -15,6 +15,8 @@ namespace Janus.Windows.Common
 	/// </summary>
 	internal class PopupHost : ToolStripDropDown
 	{
+		Control focused;
+
 		internal PopupHost()
 		{
 			AutoClose = false;
@@ -39,7 +41,22 @@ namespace Janus.Windows.Common
 			item.Size = bounds.Size;
 			Items.Add(item);
 			Size = bounds.Size;
+			focused = null;
+			foreach (Form form in Application.OpenForms)
+				if (form.ContainsFocus)
+					focused = form;
+			while (focused is ContainerControl && ((ContainerControl)focused).ActiveControl != null)
+				focused = ((ContainerControl)focused).ActiveControl;
 			Show(bounds.Location);
+		}
+
+		/// <summary>A shown drop-down gets the keys; they go on to the control that had the focus (Escape closes the drop-down there).</summary>
+		protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+		{
+			if (focused == null || focused.IsDisposed)
+				return base.ProcessCmdKey(ref msg, keyData);
+			msg.HWnd = focused.Handle;
+			return focused.PreProcessMessage(ref msg);
 		}
 	}
 }

@@ -5,7 +5,7 @@ using System.Windows.Forms;
 using Janus.Windows.TimeLine;
 
 // A window with a TimeLine showing a few tasks of a small table, grouped by their team. Each item
-// is printed with its dates and the group row it was placed under, and an item clicked is printed.
+// is printed with its dates and the group row it was placed under, an item clicked and an item's text edited are printed.
 // With a number of seconds as argument the window closes by itself after them.
 static class Program
 {
@@ -40,6 +40,12 @@ static class Program
             foreach (ITimeLineObject selected in timeLine.SelectedItems)
                 if (selected.Item != null)
                     Console.WriteLine("Item clicked: {0}", selected.Item.Text);
+            Console.Out.Flush();
+        };
+        // An item's text edited in place is printed.
+        timeLine.ItemEdited += delegate(object sender, ItemEventArgs e)
+        {
+            Console.WriteLine("Item edited: {0}", e.Item.Text);
             Console.Out.Flush();
         };
         // The members are mapped once the TimeLine is bound to the table.

@@ -413,6 +413,7 @@ namespace Janus.Windows.TimeLine
 						}
 
 						itemEditor.Bounds = textBounds;
+						Utilities.FocusControl(itemEditor.textBox);
 					}
 					else
 					{

@@ -74,12 +74,12 @@ namespace Janus.Windows.TimeLine
                 _parentRow = new RowNode(this.groupBuilder, RowType.Record, item, false);
                 // One cached value per group, stored at the group's _index. The array length
                 // equals groups.Count, so every _index must be below it.
-                item.CachedFieldValues = new object[groups.Count];
+                item._dataValues = new object[groups.Count];
                 foreach (TimeLineGroup g in groups)
                 {
                     // GetItemFieldValue returns null on a failed lookup, so an unreadable field
                     // groups as a null value instead of throwing.
-                    item.CachedFieldValues.SetValue(this.GetItemFieldValue(item, g.Field), g.Index);
+                    item._dataValues.SetValue(this.GetItemFieldValue(item, g.Field), g.Index);
                 }
                 this.groupBuilder.Children.Add(_parentRow);
             }
@@ -112,7 +112,7 @@ namespace Janus.Windows.TimeLine
             // are null.
             foreach (TimeLineItem item in this.items)
             {
-                item.CachedFieldValues = null;
+                item._dataValues = null;
             }
         }
         internal void InitializeValueLists()

@@ -1497,6 +1497,7 @@ namespace Janus.Windows.TimeLine
                             rect.Width -= minorDelta;
                         }
                         itemEditor.Bounds = rect;
+                        Utilities.FocusControl(itemEditor.textBox);
                     }
                 }
             }

@@ -188,10 +188,6 @@ namespace Janus.Windows.TimeLine
         private bool visible = true;
         private int rowHeight = 0;
         internal object[] _dataValues = null;
-        /// <summary>
-        /// The item's value of each group's field, by group index (filled by the TimeLine when it groups the items).
-        /// </summary>
-        internal object[] CachedFieldValues = null;
         internal TimeSpan duration = TimeSpan.Zero;
         private DateTime startTime = DateTime.MinValue;
         private DateTime endTime = DateTime.MinValue;

@@ -93,6 +93,25 @@ public class TimeLineTests : IDisposable
             .Invoke(timeLine, new object[] { key });
     }
 
+    // A key pressed in control, as the message loop hands it on (PreProcessMessage).
+    private static bool Press(Control control, Keys key)
+    {
+        Message m = Message.Create(control.Handle, 0x100, (IntPtr)key, IntPtr.Zero);
+        bool done = control.PreProcessMessage(ref m);
+        Application.DoEvents();
+        return done;
+    }
+
+    // The in-place editor's text box, or null.
+    private TextBox Editor()
+    {
+        foreach (Control child in timeLine.Controls)
+            foreach (Control inner in child.Controls)
+                if (inner is TextBox && !inner.IsDisposed)
+                    return (TextBox)inner;
+        return null;
+    }
+
     // The first client point that HitTest gives as area.
     private Point Find(TimeLineArea area)
     {
@@ -122,6 +141,31 @@ public class TimeLineTests : IDisposable
     }
 
     [Fact]
+    public void EnterEditsTheItemsTextInPlaceAndEscapeLeavesIt()
+    {
+        string edited = null;
+        timeLine.ItemEdited += (sender, e) => edited = e.Item.Text;
+        int x = timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
+        Click(timeLine, x, RowOf("Plan", x));
+        Press(timeLine, Keys.Enter);
+        TextBox editor = Editor();
+        Assert.Equal("Plan", editor.Text);
+        Assert.True(editor.Focused);
+        editor.Text = "Plan B";
+        Assert.True(Press(editor, Keys.Enter));
+        Assert.Null(Editor());
+        Assert.Equal("Plan B", edited);
+        Assert.Equal("Plan B", Item("Plan B").Text);
+        Assert.Equal("Plan B", ((DataTable)timeLine.DataSource).Rows[0]["Title"]);
+
+        Press(timeLine, Keys.Enter);
+        Editor().Text = "Plan C";
+        Assert.True(Press(Editor(), Keys.Escape));
+        Assert.Null(Editor());
+        Assert.NotNull(Item("Plan B"));
+    }
+
+    [Fact]
     public void AClickOnAGroupsExpandBoxFoldsAndUnfoldsIt()
     {
         int x = timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
@@ -141,8 +185,8 @@ public class TimeLineTests : IDisposable
         Click(timeLine, header.X, header.Y);
         Calendar calendar = timeLine.DropDownCalendar;
         Assert.True(calendar.Visible);
-        // Escape closes it as cancelled.
-        Assert.True(Key(Keys.Escape));
+        // Escape, which reaches the drop-down's window first, closes it as cancelled.
+        Press(calendar.Parent, Keys.Escape);
         Assert.False(calendar.Visible);
         Assert.Equal(day.AddDays(-1), timeLine.FirstDate);
 

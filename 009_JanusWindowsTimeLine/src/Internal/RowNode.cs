@@ -287,7 +287,7 @@ namespace Janus.Windows.TimeLine.Internal
 		{
 			if (this.Type == RowType.Group)
 			{
-				bool groupMatch = Utilities.CompareByInterval(parent.Record.CachedFieldValues[this.Group.Index], this.Item, null, this.Group.GroupInterval) == 0;
+				bool groupMatch = Utilities.CompareByInterval(parent.Record.GetGroupFieldValue(this.Group.Index), this.Item, null, this.Group.GroupInterval) == 0;
 				return groupMatch && this.ParentNode.MatchesParent(parent);
 			}
 

@@ -207,7 +207,7 @@ namespace Janus.Windows.TimeLine.Internal
 			foreach (RowNode node in innerList)
 			{
 				groupMatch =
-					Utilities.CompareByInterval(row.Record.CachedFieldValues[this.associatedGroup.Index], node.Item, null,
+					Utilities.CompareByInterval(row.Record.GetGroupFieldValue(this.associatedGroup.Index), node.Item, null,
 								 this.Group.GroupInterval) == 0;
 
 				if (groupMatch)
@@ -245,7 +245,7 @@ namespace Janus.Windows.TimeLine.Internal
 				bool done = false;
 				for (int cont = 0; cont < this.innerList.Count; cont++)
 				{
-					c = Utilities.CompareByInterval(row.Record.CachedFieldValues[this.associatedGroup.Index], this[cont].Item, null, this.Group.GroupInterval);
+					c = Utilities.CompareByInterval(row.Record.GetGroupFieldValue(this.associatedGroup.Index), this[cont].Item, null, this.Group.GroupInterval);
 					// Flips the comparison for descending groups so the same "insert before first
 					// c <= 0" rule applies.
 					if (this.associatedGroup.SortOrder == SortOrder.Descending)
@@ -295,7 +295,7 @@ namespace Janus.Windows.TimeLine.Internal
 				if (newNode != null)
 					groupMatch =
 						!(Utilities.CompareByInterval(
-							node.Record.CachedFieldValues[group.Index],
+							node.Record._dataValues[group.Index],
 							newNode.Item,
 							null,
 							group.GroupInterval) == 0);
@@ -316,7 +316,7 @@ namespace Janus.Windows.TimeLine.Internal
 						expanded = this.parentNode.Tree.GroupMode == GroupMode.Expanded;
 					}
 
-					newNode = new RowNode(this.parentNode, RowType.Group, node.Record.CachedFieldValues[group.Index], expanded);
+					newNode = new RowNode(this.parentNode, RowType.Group, node.Record._dataValues[group.Index], expanded);
 					newList.Add(newNode);
 					childList = newNode.Children;
 				}
