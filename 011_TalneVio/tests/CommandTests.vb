@@ -111,6 +111,8 @@ Public Class CommandTests
                                 Dim price As Object = EventHandlerTests.Member(EventHandlerTests.Member(f, "ProfileSearchControl"), "txtPrice")
                                 For Each value As Decimal In {300000D, 900000D}
                                     price.Value = value
+                                    ' Tab from the price through the empty GRM box
+                                    EventHandlerTests.Raise(EventHandlerTests.Member(EventHandlerTests.Member(f, "ProfileSearchControl"), "txtGRM"), "Validating", New System.ComponentModel.CancelEventArgs)
                                     EventHandlerTests.Click(f, "cmdSearch")
                                     found.Add(value & " " & String.Join(";", Listed(f, "gexResults")))
                                 Next

@@ -199,4 +199,36 @@ Public Class FolderJobsTests
         CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
+    ' The NOI calculator goes on after Clear Calculations: the user passes through its emptied boxes, empties one he
+    ' typed into, goes to another folder and back, and types again (an empty box gave DBNull, which the calculations'
+    ' string parameters refused with an error report).
+    <Fact>
+    Public Sub NOICalculatorGoesOnAfterItsBoxesAreEmptied()
+        WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        Dim noi As ApplicationFolder = TalneVioApp.RootFolder.CalculatorFolder.Folders.Cast(Of ApplicationFolder).First(Function(f) f.FolderName = "NOI Calculator")
+        main.CurrentFolder = noi
+        Dim view As CalculatorView = main.CurrentContentView
+        Dim box = Function(name As String) CType(EventHandlerTests.Member(view, name), TextBox)
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"NOI Calculator", Sub()
+                                   box("txtRentalIncome").Text = "100000"
+                                   EventHandlerTests.Click(view, "cmdClear")
+                                   For Each name As String In {"txtRentalIncome", "txtOtherIncome", "txtVacancyPercent"}
+                                       EventHandlerTests.Raise(box(name), "Validating", New System.ComponentModel.CancelEventArgs)
+                                   Next
+                                   box("txtOtherIncome").Text = "5000"
+                                   box("txtOtherIncome").SelectAll()
+                                   box("txtOtherIncome").SelectedText = ""
+                                   main.CurrentFolder = TalneVioApp.RootFolder.ContactsFolder
+                                   main.CurrentFolder = noi
+                                   box("txtRentalIncome").Text = "100000"
+                                   box("txtVacancyPercent").Text = "5"
+                               End Sub}})
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal("", box("txtOtherIncome").Text)
+        Assert.Equal(5000D, CDec(EventHandlerTests.Member(view, "txtVacancyDollars").Value))
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+    End Sub
+
 End Class

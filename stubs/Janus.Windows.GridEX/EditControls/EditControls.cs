@@ -71,11 +71,11 @@ namespace Janus.Windows.GridEX.EditControls
             }
         }
 
-        // Zero behaviours give 0, DBNull ones DBNull, the other null ones (ValueNull, Null, SetToNull...), EmptyString and
-        // InitialValue and NoAction Nothing (the investor profile writes its EmptyString boxes into string fields, its calculator
-        // reads them as numbers; the buyer's InitialValue boxes start at Nothing in their designer and are read the same way; the
-        // financing quote compares its NoAction boxes with 0 and writes them into string fields).
-        private object EmptyValue => Has("Zero") ? (object)0m : Has("DBNull") || !(Has("Null") || Has("Empty") || Has("Initial") || Has("NoAction")) ? DBNull.Value : null;
+        // Zero behaviours give 0, those naming DBNull (AllowDBNull, DBNullValue, SetToDBNull) DBNull, every other one Nothing:
+        // the null ones (ValueNull, Null, SetToNull...), EmptyString, InitialValue, NoAction and those naming no empty value
+        // (WholeNumbers, Value, ValueSet...). Callers write such boxes into string fields and parameters and read them as
+        // numbers (the NOI calculator's WholeNumbers boxes, the investor profile, the financing quote, the commission window).
+        private object EmptyValue => Has("Zero") ? (object)0m : Has("DBNull") ? DBNull.Value : null;
         private bool Has(string word) => NullBehavior.ToString().IndexOf(word, StringComparison.OrdinalIgnoreCase) >= 0;
 
         private void OnValueChanged(EventArgs e) => ValueChanged?.Invoke(this, e);
@@ -128,10 +128,11 @@ namespace Janus.Windows.GridEX.EditControls
             base.OnTextChanged(e);
         }
 
+        /// <summary>Leaving the box takes the typed number; an empty box keeps the value its emptying gave, or the one set in
+        /// code when the user only passed through it.</summary>
         protected override void OnValidating(CancelEventArgs e)
         {
             if (TryParse(base.Text, out decimal d)) Value = d;
-            else if (base.Text.Trim().Length == 0) Value = DBNull.Value;
             else ShowValue();
             base.OnValidating(e);
         }
