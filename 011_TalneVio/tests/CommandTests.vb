@@ -231,6 +231,39 @@ Public Class CommandTests
         Assert.NotNull((New Microsoft.Office.Interop.Outlook.Application).GetNamespace("MAPI").GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderCalendar).Items.Find("[Subject] = '" & appointment.Subject & "'"))
     End Sub
 
+    ' Tools, Outlook, Contacts: Import All brings in both contacts of Outlook's contacts folder (the import reads the
+    ' folder's items again for each item, and the stand-in listed a saved item last, so the second was skipped).
+    <Fact>
+    Public Sub ToolsOutlookContactsImportAllBringsInEveryContact()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", IO.Path.Combine(IO.Path.GetTempPath(), "CommandTests" & Guid.NewGuid.ToString("N")))
+        Dim user As String = LogInWithRights(True)
+        For Each first As String In {"Olga", "Otto"}
+            Dim contact As Object = (New Microsoft.Office.Interop.Outlook.Application).CreateItem(Microsoft.Office.Interop.Outlook.OlItemType.olContactItem)
+            contact.FirstName = first
+            contact.LastName = "Outlook" & user
+            contact.Save()
+        Next
+        Dim messages As New List(Of String)
+        ' Import All is clicked once the window has loaded, its question about mapping the categories answered
+        Dim click As New Timer With {.Interval = 100}
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(OutlookContactsForm), Sub(f)
+                                               AddHandler click.Tick, Sub()
+                                                                          If messages.Count = 0 OrElse Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType().Name = "MessageBoxForm") Then Exit Sub
+                                                                          click.Stop()
+                                                                          Item(CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items, "Import All").PerformClick()
+                                                                      End Sub
+                                               click.Start()
+                                           End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Outlook Contacts", Sub() MenuItem("&Tools", "Outlook", "Contacts").PerformClick()}}, drive, messages)
+        click.Dispose()
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Contains("All Outlook contacts have been imported to TalneVio!", messages)
+        Dim imported As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookFirstName FROM tblAddressBook WHERE ABookLastName = 'Outlook" & user & "' ORDER BY ABookFirstName", False)
+        Assert.Equal({"Olga", "Otto"}, imported.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
     ' Tools, Import From Excel: a sheet made with the Excel stand-in, its columns named as TalneVio's contact fields,
     ' is mapped to them by the wizard and its row comes in as a contact.
     <Fact>

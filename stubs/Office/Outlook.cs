@@ -77,7 +77,8 @@ namespace Microsoft.Office.Interop.Outlook
         internal readonly string Dir;
         internal MAPIFolder(string dir) { Dir = dir; Directory.CreateDirectory(dir); }
         public string Name => Path.GetFileName(Dir);
-        public Items Items => new Items(this, Directory.GetFiles(Dir, "*.xml").OrderBy(f => File.GetCreationTimeUtc(f)).ThenBy(f => f).Select(OutlookItem.Load).ToList());
+        // In the order the items were made (their own CreationTime, which a save keeps), as Outlook keeps them.
+        public Items Items => new Items(this, Directory.GetFiles(Dir, "*.xml").Select(OutlookItem.Load).OrderBy(i => i.CreationTime).ThenBy(i => i.EntryID).ToList());
         public Folders Folders => new Folders(this);
     }
 
