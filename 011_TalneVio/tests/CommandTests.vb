@@ -264,6 +264,22 @@ Public Class CommandTests
         Assert.Equal({"Olga", "Otto"}, imported.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
+    ' File, Export to Excel: the contacts folder's rows go to Excel, which shows the workbook as a file in its folder,
+    ' where they are read.
+    <Fact>
+    Public Sub FileExportToExcelShowsTheContactsRows()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", IO.Path.Combine(IO.Path.GetTempPath(), "CommandTests" & Guid.NewGuid.ToString("N")))
+        Dim user As String = LogInWithRights(True, FenriLio.Enums.eSecurityRight.eExportToExcel)
+        Call (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(user, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Xena", .LastName = "Export" & user, .FileAs = "Export" & user & ", Xena", .OwnerID = user, .WhoEntered = user})
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Export to Excel", Sub() MenuItem("&File", "Export to Excel").PerformClick()}})
+        main.Dispose()
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Dim shown() As String = IO.Directory.GetFiles(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Excel"))
+        Assert.Contains("Export" & user & ", Xena", String.Join("", shown.Select(AddressOf IO.File.ReadAllText)))
+    End Sub
+
     ' Tools, Import From Excel: a sheet made with the Excel stand-in, its columns named as TalneVio's contact fields,
     ' is mapped to them by the wizard and its row comes in as a contact.
     <Fact>

@@ -1,7 +1,8 @@
 // Stand-in for Microsoft Excel, reached by CreateObject("Excel.Application") and called late-bound. There is no
 // Excel here: a workbook keeps its sheets' cells in memory, SaveAs writes them as an XML Spreadsheet 2003 file
 // (SpreadsheetML, which Excel itself opens) or, for a .csv name, the active sheet as CSV; Open and Add(template)
-// read either form back. Nothing is shown: Visible is only kept. Only the members the program calls are here.
+// read either form back. Made visible, Excel shows its workbooks: each one not yet saved is saved into the folder
+// Excel under the user's application-data folder, where the user opens it. Only the members the program calls are here.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -22,7 +23,8 @@ namespace Microsoft.Office.Interop.Excel
     {
         public Application() { Workbooks = new Workbooks(this); }
         public string Name => "Microsoft Excel";
-        public bool Visible { get; set; }
+        private bool visible;
+        public bool Visible { get => visible; set { visible = value; if (value) Workbooks.Show(); } }
         public Workbooks Workbooks { get; }
         public Workbook ActiveWorkbook => Workbooks.Active;
         public Worksheet ActiveSheet => ActiveWorkbook?.ActiveSheet;
@@ -55,6 +57,14 @@ namespace Microsoft.Office.Interop.Excel
         }
 
         public void Close() { list.Clear(); Active = null; }
+
+        // Each workbook that has no file yet is saved as "<name> <time>.xml" in the Excel folder beside the Outlook store.
+        internal void Show()
+        {
+            var dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Excel");
+            Directory.CreateDirectory(dir);
+            foreach (var wb in list.Where(w => w.FullName == null).ToList()) wb.SaveAs(Path.Combine(dir, wb.Name + DateTime.Now.ToString(" yyyy-MM-dd HH.mm.ss") + ".xml"));
+        }
 
         private Workbook Opened(Workbook wb) { list.Add(wb); Active = wb; return wb; }
         internal void Closed(Workbook wb) { list.Remove(wb); if (Active == wb) Active = list.LastOrDefault(); }
