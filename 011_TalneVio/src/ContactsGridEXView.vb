@@ -240,10 +240,11 @@ Public Class ContactsGridEXView
     Public Overrides Sub Search(ByRef strSearch1 As SRCustomControls.SRTextBox, ByRef strSearch2 As SRCustomControls.SRTextBox, ByRef strSearch3 As SRCustomControls.SRTextBox, ByRef strSearch4 As SRCustomControls.SRTextBox, ByRef strSearch5 As SRCustomControls.SRTextBox, ByRef strSearch6 As SRCustomControls.SRTextBox, ByRef SearchType As String)
 
 
-        ' When every box is empty, the method returns and leaves the previous filter in place.
+        ' When every box is empty, the grid is reset (its filter taken off) and the method returns.
         If strSearch1.Text = "" And strSearch2.Text = "" And _
         strSearch3.Text = "" And strSearch4.Text = "" And _
     strSearch5.Text = "" And strSearch6.Text = "" Then
+            ResetGrid(True)
             Exit Sub  'return here
         End If
 

@@ -54,6 +54,13 @@ Public Class GridEXView
         GridEX.Refetch()
     End Sub
 
+    ''' <summary>
+    ''' Takes the quick search's filter off the grid, so that it shows every row again.
+    ''' </summary>
+    Public Overrides Sub ResetGrid(Optional ByVal ClearSearch As Boolean = False)
+        GridEX.RootTable.RemoveFilter()
+    End Sub
+
     Public Overrides ReadOnly Property ItemCount() As Integer
         Get
             Return GridEX.RowCount

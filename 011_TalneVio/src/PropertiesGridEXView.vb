@@ -181,8 +181,8 @@ Public Class PropertiesGridEXView
     End Sub
 
     Public Overrides Sub Search(ByRef strSearch1 As SRTextBox, ByRef strSearch2 As SRTextBox, ByRef strSearch3 As SRTextBox, ByRef strSearch4 As SRTextBox, ByRef strSearch5 As SRTextBox, ByRef strSearch6 As SRTextBox, ByRef SearchType As String)
-        ' With all six boxes empty the method returns and the existing filter stays in place.
-        If strSearch1.Text = "" And strSearch2.Text = "" And strSearch3.Text = "" And strSearch4.Text = "" And strSearch5.Text = "" And strSearch6.Text = "" Then Return
+        ' With all six boxes empty the grid is reset (its filter taken off) and the method returns.
+        If strSearch1.Text = "" And strSearch2.Text = "" And strSearch3.Text = "" And strSearch4.Text = "" And strSearch5.Text = "" And strSearch6.Text = "" Then ResetGrid(True) : Return
 
         Dim fltCol1 As GridEXColumn
         Dim fcQCFilterCondition As New GridEXFilterCondition

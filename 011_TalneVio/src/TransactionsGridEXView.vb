@@ -192,8 +192,8 @@ Public Class TransactionsGridEXView
 #Region " Search "
     Public Overrides Sub Search(ByRef strSearch1 As SRCustomControls.SRTextBox, ByRef strSearch2 As SRCustomControls.SRTextBox, ByRef strSearch3 As SRCustomControls.SRTextBox, ByRef strSearch4 As SRCustomControls.SRTextBox, ByRef strSearch5 As SRCustomControls.SRTextBox, ByRef strSearch6 As SRCustomControls.SRTextBox, ByRef SearchType As String)
 
-        ' When all six boxes are empty, the existing filter is left in place.
-        If strSearch1.Text = "" And strSearch2.Text = "" And strSearch3.Text = "" And strSearch4.Text = "" And strSearch5.Text = "" And strSearch6.Text = "" Then Exit Sub
+        ' When all six boxes are empty, the grid is reset (its filter taken off).
+        If strSearch1.Text = "" And strSearch2.Text = "" And strSearch3.Text = "" And strSearch4.Text = "" And strSearch5.Text = "" And strSearch6.Text = "" Then ResetGrid(True) : Exit Sub
 
         Dim cColumn As Janus.Windows.GridEX.GridEXColumn
         Dim cCond As New Janus.Windows.GridEX.GridEXFilterCondition

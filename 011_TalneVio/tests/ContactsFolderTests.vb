@@ -126,6 +126,30 @@ Public Class ContactsFolderTests
         Assert.True(CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ABookDeleted FROM tblAddressBook WHERE ABookUniqueCode = " & personUC)))
     End Sub
 
+    ' In each folder with a quick search a search that finds nothing empties the list; the box emptied
+    ' again, Enter shows every row again.
+    <Fact>
+    Public Sub AnEmptiedQuickSearchShowsEveryRowAgain()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Search " & userID, .PropertyPrivate = "False"}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Call (New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = "Search " & userID, .DealType_FK = "2", .DealBrokeragePropertyUC_FK = prop.PropertyUC, .DealBrokerageWhoEnteredUserLogin_FK = userID})
+        Assert.True((New SRBusinessLogic.SRBLDocuments).SaveDocument(New ZallaLix.clsDocuments With {.DocumentTableUC_FK = "2", .DocumentRecordUC_FK = prop.PropertyUC, .DocumentPath = "letter.doc",
+            .DocumentDescription = "Search " & userID, .DocumentIsWebsite = "False", .DocumentIsLinkToComputer = "False", .DocumentType = "1", .DocumentWhoEnteredUserLogin_FK = userID, .DocumentLocationChosenByUser = "False"}))
+        Dim main As MainForm = ContactsFolder()
+        Dim box As Control = CType(EventHandlerTests.Member(main, "txtSearch1"), Control)
+        For Each folder As ApplicationFolder In {main.CurrentFolder, TalneVioApp.RootFolder.PropertiesFolder, TalneVioApp.RootFolder.TransactionsFolder, TalneVioApp.RootFolder.DocumentsFolder}
+            main.CurrentFolder = folder
+            Dim all As Integer = Rows(main).Count
+            Assert.True(all > 0, folder.FolderName)
+            For Each text As String In {"Zzzz" & userID, ""}
+                box.Text = text
+                EventHandlerTests.Raise(box, "KeyDown", New KeyEventArgs(Keys.Enter))
+                Assert.True(Rows(main).Count = If(text = "", all, 0), folder.FolderName & " " & text & ": " & Rows(main).Count)
+            Next
+        Next
+    End Sub
+
     ' The contacts list's row of the contact made current and opened by Open.
     Private Shared Function OpenFromTheList(ByVal main As MainForm, ByVal uc As Integer) As ContactForm
         Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
