@@ -403,8 +403,13 @@ Public Class MainForm
         Return team
     End Function
 
-    Private Sub OpenReport(ByVal mode As ZallaLix.clsReportCriteria.eReportMode)
-        frmReportWizard.OpenForIndividualReport(New ZallaLix.clsReportCriteria With {.reportMode = mode, .reportType = ZallaLix.clsReportCriteria.eReportType.eShort}, False)
+    ''' <summary>
+    ''' The wizard walks the report's steps (clsReportCriteria.eReportTabs, the last the print step): the saved
+    ''' criteria, then the criteria its mode fills and saves; its criteria can be saved under a name and chosen again.
+    ''' </summary>
+    Private Sub OpenReport(ByVal mode As ZallaLix.clsReportCriteria.eReportMode, ByVal name As ZallaLix.clsReportCriteria.eReportNames, ByVal tabs As String)
+        frmReportWizard.OpenForIndividualReport(New ZallaLix.clsReportCriteria With {.reportMode = mode, .reportType = ZallaLix.clsReportCriteria.eReportType.eShort,
+            .ReportName = name, .TabSet = tabs, .ReportCriteriaStored = True}, False)
     End Sub
 
     Private Sub commandManager_CommandClick(ByVal sender As Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles commandManager.CommandClick
@@ -482,11 +487,11 @@ Public Class MainForm
                 Case cmdSyncToDos.Key
                     OutlookAppointmentsForm.OpenForm(OutlookAppointmentsForm.eMode.eSyncTodo)
                 Case cmdContactReport.Key
-                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eContact)
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eContact, ZallaLix.clsReportCriteria.eReportNames.eContactsShort, "0,2,3,4,11,12")
                 Case cmdPropertyReport.Key
-                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eProperty)
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eProperty, ZallaLix.clsReportCriteria.eReportNames.ePropertyShort, "0,1,2,3,4,5,6,8,12")
                 Case cmdTransactionReport.Key
-                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eDeal)
+                    OpenReport(ZallaLix.clsReportCriteria.eReportMode.eDeal, ZallaLix.clsReportCriteria.eReportNames.eTransDealByDeal, "0,1,2,3,4,5,6,7,8,12")
 
                 Case cmdAdminOptions.Key
                     frmAdmin.OpenForm()

@@ -253,6 +253,10 @@ Partial Public Class frmReportWizard
           cmdCheckAllUsers.Visible = True
           cmdUncheckAllUsers.Visible = True
 
+          ' The users whose contacts may be chosen, by their user ids (HiddenUC, which SaveTab collects).
+          sql = "SELECT CAST(0 AS bit) AS [Include?], UserID AS HiddenUC, ABookFileAs AS Salesperson FROM tblUserSecurity " & _
+                "INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK = tblAddressBook.ABookUniqueCode WHERE ISNULL(tblUserSecurity.Deleted, 0) = 0 ORDER BY ABookFileAs"
+          Call Functions.GridEx.FillGridExWithDataTable(grdUsers, Functions.Data.GetDataTable(sql, False), True, False, True, True, False, False)
         End If
 
         'not specifying the contact type forces just individuals to be printed. 

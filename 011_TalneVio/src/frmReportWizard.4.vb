@@ -238,8 +238,8 @@ Partial Public Class frmReportWizard
 #Region " Determine Next Tab"
     ''' <summary>
     ''' This returns the entry after CurrentTab in arrTabs. The last entry, or a tab not in the
-    ''' list, leads to Finish. For example, with TabSet "2,5,9", tab 5 gives 9 and tab 9 gives
-    ''' Finish. Entries are trimmed, so spaces after commas are allowed.
+    ''' list, leads to Finish; -1, the wizard's start, gives the first entry. For example, with TabSet
+    ''' "2,5,9", tab 5 gives 9 and tab 9 gives Finish. Entries are trimmed, so spaces after commas are allowed.
     ''' </summary>
     Private Function DetermineNextTabFromSet(ByVal CurrentTab As eReportTabs) As eReportTabs
         Dim intC As Integer
@@ -258,6 +258,7 @@ Partial Public Class frmReportWizard
                 tabnum = eReportTabs.ePrint
             ElseIf CurrentTab = -1 Then
                 tabnum = CType(arrTabs(0), Integer)
+                Exit For
             End If
         Next intC
 

@@ -23,7 +23,7 @@ Partial Public Class frmReportWizard
     ''' </summary>
     Private Function SaveTab(ByVal TabNum As clsReportCriteria.eReportTabs)
         Select Case TabNum
-            Case clsReportCriteria.eReportTabs.eReportCriteriaOpt
+            Case clsReportCriteria.eReportTabs.epropReportTypeComRes
                 If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
                     If optWithCommissions.Checked = True Then : myReportCriteria.withCommissions = True
                     Else : myReportCriteria.withCommissions = False
@@ -38,6 +38,8 @@ Partial Public Class frmReportWizard
                     If rdbPropertyListReport.Checked = True Then : myReportCriteria.isResidential = False
                     Else : myReportCriteria.isResidential = True
                     End If
+                    ' The property types offered are those of the kind chosen.
+                    If previousrescomtype <> IIf(myReportCriteria.isResidential, 1, 2) Then RefreshResidentialCommercial(myReportCriteria.isResidential)
                 End If
             Case clsReportCriteria.eReportTabs.eTypeShortLong
                 If rdbLongReport.Checked = True Then : myReportCriteria.reportType = clsReportCriteria.eReportType.eLong
@@ -282,7 +284,7 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
     ''' </summary>
     Private Function LoadTab(ByVal TabNum As clsReportCriteria.eReportTabs)
         Select Case TabNum
-            Case clsReportCriteria.eReportTabs.eReportCriteriaOpt
+            Case clsReportCriteria.eReportTabs.epropReportTypeComRes
                 If myReportCriteria.reportMode = clsReportCriteria.eReportMode.eCommissions Then
                     If myReportCriteria.withCommissions = True Then : optWithCommissions.Checked = True
                     Else : optWithoutCommissions.Checked = True

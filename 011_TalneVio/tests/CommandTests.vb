@@ -133,33 +133,151 @@ Public Class CommandTests
         Assert.Contains("Plaza sale " & user, found(3))
     End Sub
 
-    ' Tools, Reports: the contacts and properties reports are made from the wizard's Finish and their viewer shows the
-    ' saved records' rows; the transactions report opens its wizard too (its rows depend on every deal of the
-    ' database having its kind's row, which other tests' deals lack).
-    <Fact>
-    Public Sub ToolsReportsShowTheSavedRecords()
-        Dim user As String = LogInWithRights(True)
-        Dim plaza As New ZallaLix.clsProperty With {.PropertyTypeUC_FK = "3", .PropertyFileAsName = "Report plaza " & user, .PropertyCity = "Capital City"}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(plaza))
-        Dim shown As New List(Of String)
-        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
-            {GetType(frmReportWizard), Sub(f) EventHandlerTests.Click(f, "cmdNext")},
-            {GetType(frmReportViewer), Sub(f)
-                                           Dim report As Object = CType(EventHandlerTests.Member(f, "CrystalReportViewer1"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource
-                                           For Each table As DataTable In CType(EventHandlerTests.Member(report, "Tables"), List(Of DataTable))
-                                               shown.AddRange(table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
-                                           Next
-                                           f.Close()
-                                       End Sub}}
-        Dim openings As New Dictionary(Of String, Action)
-        For Each report As String In {"Contacts", "Properties", "Transactions"}
-            Dim text As String = report
-            openings(text) = Sub() MenuItem("&Tools", "Reports", text).PerformClick()
+    ' The rows the report viewer shows (the stand-in's tables), each as its cells joined by "|"; the viewer is closed.
+    Private Shared Sub ReadReport(ByVal viewer As Form, ByVal shown As List(Of String))
+        Dim report As Object = CType(EventHandlerTests.Member(viewer, "CrystalReportViewer1"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource
+        For Each table As DataTable In CType(EventHandlerTests.Member(report, "Tables"), List(Of DataTable))
+            shown.AddRange(table.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
         Next
-        Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, drive)
+        viewer.Close()
+    End Sub
+
+    ' The report wizard walked with Next from the step it opens on, doing on each step (by its tab) what is given,
+    ' and finished with Next on its last step (then named Finish); gives the steps it showed.
+    Private Shared Function Walk(ByVal wizard As Form, ByVal atStep As Dictionary(Of Integer, Action)) As List(Of Integer)
+        Dim tabs As Janus.Windows.UI.Tab.UITab = EventHandlerTests.Member(wizard, "uiTabReportControl")
+        Dim seen As New List(Of Integer)
+        Do
+            seen.Add(tabs.SelectedIndex)
+            If atStep.ContainsKey(tabs.SelectedIndex) Then atStep(tabs.SelectedIndex)()
+            Dim last As Boolean = EventHandlerTests.Member(wizard, "cmdNext").Text = "Finish"
+            EventHandlerTests.Click(wizard, "cmdNext")
+            If last Then Return seen
+        Loop
+    End Function
+
+    ' A wizard grid's rows checked with its Check All, then the row whose column holds the text unchecked.
+    Private Shared Sub AllBut(ByVal wizard As Form, ByVal grid As String, ByVal checkAll As String, ByVal column As String, ByVal text As String)
+        EventHandlerTests.Click(wizard, checkAll)
+        CType(EventHandlerTests.Member(wizard, grid), Janus.Windows.GridEX.GridEX).GetRows().Single(Function(r) r.Cells(column).Text = text).Cells("Include?").Value = False
+    End Sub
+
+    ' Tools, Reports, Contacts: the wizard walks the saved criteria, format, contact types, statuses and contact group
+    ' (Previous goes back a step), and with one of two contacts' statuses unchecked the report shows only the other
+    ' contact. The criteria saved under a name are offered when the wizard opens again, run again by Load, and deleted.
+    <Fact>
+    Public Sub TheContactsReportWalksItsCriteriaAndSavesThem()
+        Dim user As String = LogInWithRights(True)
+        Dim statuses As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT StatusUC, StatusDescription FROM tblStatus WHERE StatusType = 'Contact'", False)
+        Dim names() As String = {"Hot" & user & ", Ann", "Cold" & user & ", Bob"}
+        For Each c As String() In {({names(0), "Hot"}), ({names(1), "Inactive"})}
+            Call (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(user, New ZallaLix.clsAddressBookIndividual With {.FileAs = c(0), .LastName = c(0), .WhoEntered = user,
+                .StatusUC_FK = CInt(statuses.Select("StatusDescription = '" & c(1) & "'")(0)("StatusUC"))})
+        Next
+        Dim saved As String = "Hot ones " & user
+        Dim wizardJob As Action(Of Form) = Nothing
+        Dim steps As New List(Of Integer), back As Integer, shown As New List(Of String), offered As New List(Of String), left As New List(Of String)
+        Dim combo = Function(f As Form) CType(EventHandlerTests.Member(f, "cmbReportCriteria"), Janus.Windows.EditControls.UIComboBox)
+        Dim texts = Function(f As Form) combo(f).Items.Cast(Of Janus.Windows.EditControls.UIComboBoxItem).Select(Function(i) i.Text).Where(Function(t) t <> "").ToList()
+        Dim pick = Sub(f As Form) combo(f).SelectedIndex = combo(f).Items.Cast(Of Janus.Windows.EditControls.UIComboBoxItem).Select(Function(i) i.Text).ToList().IndexOf(saved)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f) wizardJob(f)},
+            {GetType(frmReportViewer), Sub(f) ReadReport(f, shown)},
+            {GetType(MessageBox).GetNestedType("MessageBoxForm", System.Reflection.BindingFlags.NonPublic), Sub(f) f.DialogResult = DialogResult.Yes}}
+        Dim open As Action = Sub() MenuItem("&Tools", "Reports", "Contacts").PerformClick()
+        Dim openings As New Dictionary(Of String, Action) From {
+            {"walked", Sub()
+                           wizardJob = Sub(f) steps = Walk(f, New Dictionary(Of Integer, Action) From {
+                               {4, Sub() AllBut(f, "grdStatus", "cmdCheckAllStatus", "Status", "Inactive")},
+                               {12, Sub()
+                                        EventHandlerTests.Click(f, "cmdPrevious")
+                                        back = CType(EventHandlerTests.Member(f, "uiTabReportControl"), Janus.Windows.UI.Tab.UITab).SelectedIndex
+                                        EventHandlerTests.Click(f, "cmdNext")
+                                        EventHandlerTests.Member(f, "txtReportCriteria").Text = saved
+                                    End Sub}})
+                           open()
+                       End Sub},
+            {"loaded", Sub()
+                           wizardJob = Sub(f)
+                                           offered = texts(f)
+                                           pick(f)
+                                           EventHandlerTests.Click(f, "cmdLoadMacro")
+                                       End Sub
+                           open()
+                       End Sub},
+            {"deleted", Sub()
+                            wizardJob = Sub(f)
+                                            pick(f)
+                                            EventHandlerTests.Click(f, "cmdDeleteMacro")
+                                            left = texts(f)
+                                            f.Close()
+                                        End Sub
+                            open()
+                        End Sub}}
+        Dim asked As New List(Of String)
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, drive, asked)
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
-        Assert.Contains(shown, Function(row) row.Contains("|Sam||Search|"))
-        Assert.Contains(shown, Function(row) row.Contains(plaza.PropertyFileAsName))
+        Assert.Equal({0, 2, 3, 4, 11, 12}, steps)
+        Assert.Equal(11, back)
+        Assert.Equal(2, shown.Where(Function(row) row.Contains(names(0))).Count)
+        Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)))
+        Assert.Equal({saved}, offered)
+        Assert.Empty(left)
+        Assert.Equal({"Are you sure you want to delete?"}, asked)
+    End Sub
+
+    ' Tools, Reports, Properties: the wizard walks the saved criteria, the kind of property list (whose property types
+    ' the types step offers), format, types, statuses, city and state, salespeople and main contact, and with one of two
+    ' properties' states unchecked the report shows only the other property.
+    <Fact>
+    Public Sub ThePropertiesReportWalksItsCriteria()
+        Dim user As String = LogInWithRights(True)
+        Dim names() As String = {"East plaza " & user, "West plaza " & user}
+        For Each n As Integer In {0, 1}
+            TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblState (State, StateCode) VALUES ('State " & n & "', '" & user & n & "')")
+            Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(New ZallaLix.clsProperty With {.PropertyClassificationUC_FK = "9", .PropertyFileAsName = names(n), .PropertyState = user & n}))
+        Next
+        Dim steps As New List(Of Integer), shown As New List(Of String), types As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f) steps = Walk(f, New Dictionary(Of Integer, Action) From {
+                {3, Sub() types.AddRange(CType(EventHandlerTests.Member(f, "grdTypes"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Type").Text))},
+                {5, Sub() AllBut(f, "grdStates", "cmdCheckAllSates", "Statecode", user & "1")}})},
+            {GetType(frmReportViewer), Sub(f) ReadReport(f, shown)}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Properties", Sub() MenuItem("&Tools", "Reports", "Properties").PerformClick()}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({0, 1, 2, 3, 4, 5, 6, 8, 12}, steps)
+        Assert.Contains("Office Building", types)
+        Assert.DoesNotContain("1-Family House", types)
+        Assert.Contains(shown, Function(row) row.Contains(names(0)))
+        Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)))
+    End Sub
+
+    ' Tools, Reports, Transactions: the wizard walks the saved criteria, the kind of property, format and transaction
+    ' types, property types, statuses, city and state, salespeople, banks and main contact, and the report shows the
+    ' deal of the status left checked, not the one of the status unchecked.
+    <Fact>
+    Public Sub TheTransactionsReportWalksItsCriteria()
+        Dim user As String = LogInWithRights(True)
+        Dim statuses As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT StatusUC, StatusDescription FROM tblStatus WHERE StatusType = 'BrokerageDeal' ORDER BY StatusOrder", False)
+        Dim names() As String = {"Plaza sale " & user, "Plaza let go " & user}
+        Dim plaza As New ZallaLix.clsProperty With {.PropertyClassificationUC_FK = "9", .PropertyFileAsName = "Report plaza " & user}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(plaza))
+        For Each n As Integer In {0, 1}
+            Call (New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = names(n), .DealType_FK = "2",
+                .DealBrokeragePropertyUC_FK = plaza.PropertyUC, .DealBrokerageStatusUC_FK = CStr(statuses.Rows(n)("StatusUC")), .DealBrokerageWhoEnteredUserLogin_FK = user})
+        Next
+        Dim steps As New List(Of Integer), shown As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f) steps = Walk(f, New Dictionary(Of Integer, Action) From {
+                {4, Sub() AllBut(f, "grdStatus", "cmdCheckAllStatus", "HiddenUC", CStr(statuses.Rows(1)("StatusUC")))}})},
+            {GetType(frmReportViewer), Sub(f) ReadReport(f, shown)}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Transactions", Sub() MenuItem("&Tools", "Reports", "Transactions").PerformClick()}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({0, 1, 2, 3, 4, 5, 6, 7, 8, 12}, steps)
+        Assert.Contains(shown, Function(row) row.Contains(names(0)))
+        Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)))
     End Sub
 
     ' The item of a window's command bar with the text given, as the user clicks it.
