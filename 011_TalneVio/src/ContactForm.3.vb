@@ -573,7 +573,7 @@ Partial Public Class ContactForm
         Dim rc As New ZallaLix.clsReportCriteria
 
         rc.reportMode = clsReportCriteria.eReportMode.eContact
-        rc.reportType = clsReportCriteria.eReportType.eLong
+        rc.reportType = clsReportCriteria.eReportType.eList
         rc.IndividualReportUC = mUniqueCode
 
         Call frmReportWizard.OpenForIndividualReport(rc, False)

@@ -288,12 +288,14 @@ Public Class ContactsFolderTests
         Return texts
     End Function
 
-    ' Print > This Contact: the wizard opens on its last step and Finish shows the contact's long
-    ' report in the report viewer.
+    ' Print > This Contact: the wizard opens on its last step and Finish shows that contact's report
+    ' in the report viewer, no other contact.
     <Fact>
-    Public Sub TheContactsLongReportShowsItsData()
+    Public Sub ThisContactsReportShowsThatContactAlone()
         Dim userID As String = WindowsOpenTests.LogIn()
-        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Ray", .LastName = "Report" & userID, .FileAs = "Report" & userID & ", Ray", .WhoEntered = userID})
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim uc As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Ray", .LastName = "Report" & userID, .FileAs = "Report" & userID & ", Ray", .WhoEntered = userID})
+        book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Rex", .LastName = "Report" & userID, .FileAs = "Report" & userID & ", Rex", .WhoEntered = userID})
         Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
         Dim shown As New List(Of String), types As New List(Of ZallaLix.clsReportCriteria.eReportType)
         Driving(New Dictionary(Of Type, Action(Of Form)) From {
@@ -304,6 +306,7 @@ Public Class ContactsFolderTests
                                        End Sub}},
             Sub() CommandTests.Item(CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items, "This Contact").PerformClick())
         Assert.Contains("Report" & userID & ", Ray", shown)
+        Assert.DoesNotContain("Report" & userID & ", Rex", shown)
         f.Close()
     End Sub
 
