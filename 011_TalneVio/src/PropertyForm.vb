@@ -578,14 +578,23 @@ Partial Public Class PropertyForm
     End Sub
 
     ''' <summary>
-    ''' Opens the report wizard on this property.
+    ''' Opens the report wizard on this property's fact sheet: the residential one for a residential property, else
+    ''' the snapshot of the property's report data (vw_Crystal_PropertyData), to which the sheet adds photos and logo.
     ''' </summary>
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim rc As New ZallaLix.clsReportCriteria
 
         rc.reportMode = ZallaLix.clsReportCriteria.eReportMode.eProperty
-        rc.reportType = ZallaLix.clsReportCriteria.eReportType.eLong
         rc.IndividualReportUC = mUniqueCode
+        rc.isResidential = Functions.Properties.PropertyClassificationIsResidential(CLng(Val(prop.PropertyClassificationUC_FK & "")))
+        If rc.isResidential Then
+            rc.reportType = ZallaLix.clsReportCriteria.eReportType.eResidentialFactSheet
+        Else
+            rc.reportType = ZallaLix.clsReportCriteria.eReportType.eIndividual
+            rc.reportStyle = "Snapshot"
+            rc.PropertyFinancialDS = (New SRBusinessLogic.SRBLReports).loadPropResidentialData(mUniqueCode)
+            rc.PropertyFinancialDS.Tables(0).TableName = "vw_Crystal_PropertyData"
+        End If
 
         Call frmReportWizard.OpenForIndividualReport(rc, False)
     End Sub

@@ -217,25 +217,33 @@ Public Class PropertyDealTests
         Assert.Equal({"Due Diligence,Appraisal Date", "2"}, seen)
     End Sub
 
-    ' The property window's Print opens the report wizard on the property, and its Finish shows the property's
-    ' long report in the report viewer.
+    ' The property window's Print opens the report wizard on the property's fact sheet, and its Finish shows that
+    ' property alone in the report viewer: a residential property's sheet and a commercial one's.
     <Fact>
-    Public Sub ThePropertyWindowsPrintShowsThePropertysReport()
+    Public Sub ThePropertyWindowsPrintShowsThatPropertyAlone()
         WindowsOpenTests.LogIn()
-        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Print test " & Guid.NewGuid.ToString("N")}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Dim classes As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT PropertyClassificationUC, PropertyClassTypeUC_FK FROM tblPropertyClassification", False)
+        Dim props As New List(Of ZallaLix.clsProperty)
+        For Each kind As Integer In {1, 3}
+            ' a residential property is filed under its street number and name
+            props.Add(New ZallaLix.clsProperty With {.PropertyFileAsName = "Print test " & Guid.NewGuid.ToString("N"), .PropertyStreetNumber = "12", .PropertyStreetName = Guid.NewGuid.ToString("N"),
+                .PropertyClassificationUC_FK = CStr(classes.Select("PropertyClassTypeUC_FK = " & kind)(0)(0))})
+            Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(props.Last()))
+        Next
         MainWindowOn(Function(root) root.PropertiesFolder)
-        PropertyForm.OpenForm(CLng(prop.PropertyUC))
-        Dim f As PropertyForm = Application.OpenForms.OfType(Of PropertyForm)().Single()
-        Dim shown As New List(Of String)
-        ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
-            {GetType(frmReportWizard), Sub(wizard) EventHandlerTests.Click(wizard, "cmdNext")},
-            {GetType(frmReportViewer), Sub(viewer)
-                                           shown.AddRange(ContactsFolderTests.GridTexts(viewer))
-                                           viewer.Close()
-                                       End Sub}},
-            Sub() EventHandlerTests.Click(f, "cmdPrint"))
-        Assert.Contains(prop.PropertyFileAsName, shown)
-        f.Close()
+        For Each prop As ZallaLix.clsProperty In props
+            PropertyForm.OpenForm(CLng(prop.PropertyUC))
+            Dim f As PropertyForm = Application.OpenForms.OfType(Of PropertyForm)().Single()
+            Dim shown As New List(Of String)
+            ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
+                {GetType(frmReportWizard), Sub(wizard) EventHandlerTests.Click(wizard, "cmdNext")},
+                {GetType(frmReportViewer), Sub(viewer)
+                                               shown.AddRange(ContactsFolderTests.GridTexts(viewer))
+                                               viewer.Close()
+                                           End Sub}},
+                Sub() EventHandlerTests.Click(f, "cmdPrint"))
+            Assert.Equal({prop.PropertyFileAsName}, props.Select(Function(p) p.PropertyFileAsName).Where(Function(name) shown.Contains(name)))
+            f.Close()
+        Next
     End Sub
 End Class
