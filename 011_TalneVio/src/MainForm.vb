@@ -122,6 +122,9 @@ Public Class MainForm
         pnlSearch.Visible = mCurrentFolder IsNot Nothing AndAlso ((mCurrentFolder.SupportedFeatures And FolderFeatures.QuickSearch) = FolderFeatures.QuickSearch OrElse _
             (view IsNot Nothing AndAlso view.GetType().GetMethod("Search").DeclaringType IsNot GetType(ContentViewControl)))
         FillViewCommands()
+        ' File's Print and Print Preview work only where the view prints.
+        cmdPrint.IsEnabled = view IsNot Nothing AndAlso view.Printable
+        cmdPrintPreview.IsEnabled = cmdPrint.IsEnabled
         ShowSearchBoxes(view)
         BindReadingPane()
         OnCurrentItemChanged()
@@ -428,6 +431,8 @@ Public Class MainForm
                         view.PrintCalculator()
                     ElseIf view IsNot Nothing AndAlso view.Printable Then
                         Using dialog As New PrintDialog With {.Document = view.GetPrintDoc()}
+                            ' Mono's print preview leaves its own print controller on the document, which would print into the preview.
+                            dialog.Document.PrintController = New System.Drawing.Printing.StandardPrintController
                             If dialog.ShowDialog(Me) = DialogResult.OK Then dialog.Document.Print()
                         End Using
                     End If

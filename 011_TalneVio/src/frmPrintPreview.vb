@@ -27,6 +27,8 @@ Public Class frmPrintPreview
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim dlg As New PrintDialog
         dlg.Document = PrintPreviewControl1.Document
+        ' Mono's preview leaves its own print controller on the document, which would print into the preview.
+        dlg.Document.PrintController = New System.Drawing.Printing.StandardPrintController
         If dlg.ShowDialog(Me) = DialogResult.OK Then PrintPreviewControl1.Document.Print()
     End Sub
 

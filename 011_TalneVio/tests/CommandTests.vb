@@ -133,6 +133,18 @@ Public Class CommandTests
         Assert.Contains("Plaza sale " & user, found(3))
     End Sub
 
+    ' File's Print and Print Preview are usable only where the folder's view prints: greyed in the list folders, usable
+    ' in the Calendar and the Calculators.
+    <Fact>
+    Public Sub FilePrintIsUsableOnlyWhereTheViewPrints()
+        LogInWithRights(True)
+        For Each folder As ApplicationFolder In TalneVioApp.RootFolder.Folders
+            TalneVioApp.MainForm.CurrentFolder = folder
+            Dim printable As Boolean = TypeOf folder Is CalendarFolder OrElse TypeOf folder Is CalculatorFolder
+            Assert.True(printable = MenuItem("&File", "&Print...").Enabled AndAlso printable = MenuItem("&File", "Print Preview").Enabled, folder.FolderName)
+        Next
+    End Sub
+
     ' The rows the report viewer shows (the stand-in's tables), each as its cells joined by "|"; the viewer is closed.
     Private Shared Sub ReadReport(ByVal viewer As Form, ByVal shown As List(Of String))
         Dim report As Object = CType(EventHandlerTests.Member(viewer, "CrystalReportViewer1"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource
