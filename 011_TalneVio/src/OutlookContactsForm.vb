@@ -305,6 +305,7 @@ Partial Public Class OutlookContactsForm
             If objOutlook.ImportFromOutlook(FenriLio.PublicVariables.CurrentUserID, Nothing) Then
                 StandardInformation("All Outlook contacts have been imported to TalneVio!", "Success")
             End If
+            TalneVioApp.MainForm.ReloadFolders(GetType(ContactsFolder), GetType(ContactsSubFolder))
 
             cmdExit_Click(Nothing, Nothing)
 
@@ -369,6 +370,7 @@ Partial Public Class OutlookContactsForm
             If objOutlook.ImportFromOutlook(FenriLio.PublicVariables.CurrentUserID, importdt) = True Then
                 StandardInformation("Selected Outlook contacts have been imported to TalneVio!", "Success")
             End If
+            TalneVioApp.MainForm.ReloadFolders(GetType(ContactsFolder), GetType(ContactsSubFolder))
 
             cmdExit_Click(Nothing, Nothing)
 
@@ -393,6 +395,7 @@ Partial Public Class OutlookContactsForm
             If objOutlook.ExportToOutlook(FenriLio.PublicVariables.CurrentUserID, CType(ZallaLix.Global.PublicVariables.CurrentUserContactInfo, ZallaLix.clsAddressBook).UniqueCode, ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, "") = True AndAlso objOutlook.ImportFromOutlook(FenriLio.PublicVariables.CurrentUserID, Nothing) = True Then
                 StandardInformation("Contacts in TalneVio and Outlook databases have been synchronized!!", "Success!")
             End If
+            TalneVioApp.MainForm.ReloadFolders(GetType(ContactsFolder), GetType(ContactsSubFolder))
 
             cmdExit_Click(Nothing, Nothing)
 

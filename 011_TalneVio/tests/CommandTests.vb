@@ -362,11 +362,13 @@ Public Class CommandTests
     End Sub
 
     ' Tools, Outlook, Contacts: Import All brings in both contacts of Outlook's contacts folder (the import reads the
-    ' folder's items again for each item, and the stand-in listed a saved item last, so the second was skipped).
+    ' folder's items again for each item, and the stand-in listed a saved item last, so the second was skipped), and
+    ' the Contacts folder shown lists them (it was not loaded again after the import).
     <Fact>
     Public Sub ToolsOutlookContactsImportAllBringsInEveryContact()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", IO.Path.Combine(IO.Path.GetTempPath(), "CommandTests" & Guid.NewGuid.ToString("N")))
         Dim user As String = LogInWithRights(True)
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
         For Each first As String In {"Olga", "Otto"}
             Dim contact As Object = (New Microsoft.Office.Interop.Outlook.Application).CreateItem(Microsoft.Office.Interop.Outlook.OlItemType.olContactItem)
             contact.FirstName = first
@@ -388,8 +390,12 @@ Public Class CommandTests
         Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
             {"Outlook Contacts", Sub() MenuItem("&Tools", "Outlook", "Contacts").PerformClick()}}, drive, messages)
         click.Dispose()
+        Dim listed As List(Of String) = ContactsFolderTests.Rows(main).Where(Function(r) r.Cells("ABookLastName").Text = "Outlook" & user).Select(Function(r) r.Cells("ABookFirstName").Text).ToList()
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
+        main.Dispose()
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.Contains("All Outlook contacts have been imported to TalneVio!", messages)
+        Assert.Equal({"Olga", "Otto"}, listed.OrderBy(Function(n) n))
         Dim imported As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT ABookFirstName FROM tblAddressBook WHERE ABookLastName = 'Outlook" & user & "' ORDER BY ABookFirstName", False)
         Assert.Equal({"Olga", "Otto"}, imported.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
