@@ -347,6 +347,37 @@ Public Class CommandTests
         Assert.Equal(Not licencesTaken, security.CheckIfActive(newUser))
     End Sub
 
+    ' Tools, Action Plan Templates, Contacts: New, a plan's name and two steps typed into its list (each cell left with
+    ' Tab), Save: the plan is listed and, read back from the database, shows its two steps with their offsets.
+    <Fact>
+    Public Sub ToolsActionPlanTemplatesSavesANewPlanWithItsSteps()
+        LogInWithRights(True)
+        Dim name As String = "Buyer follow-up " & New Random().Next(100000, 999999)
+        Dim seen As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmAdminActionTypes), Sub(f) EventHandlerTests.Member(f, "optContacts").Checked = True},
+            {GetType(ActionPlan), Sub(f)
+                                      Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexActionPlans")
+                                      Try
+                                          EventHandlerTests.Click(f, "cmdAddActionPlan")
+                                          EventHandlerTests.Member(f, "txtActionPlan").Text = name
+                                          For Each typed As String() In {({"Final Walkthrough", "3"}), ({"Closing", "7"})}
+                                              PropertyDialogTests.TypeAndTab(list, list.RecordCount, "Event", typed(0))
+                                              PropertyDialogTests.TypeAndTab(list, list.RecordCount - 1, "Offset", typed(1))
+                                          Next
+                                          EventHandlerTests.Click(f, "cmdSave")
+                                          Dim plans As ListBox = EventHandlerTests.Member(f, "lstActionPlans")
+                                          seen.Add(plans.Text & ": " & String.Join(", ", list.GetRows().Where(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).Select(Function(r) r.Cells("Event").Text & " " & r.Cells("Offset").Text)))
+                                      Finally
+                                          f.Close()
+                                      End Try
+                                  End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Action Plan Templates", Sub() MenuItem("&Tools", "Action Plan Templates").PerformClick()}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({name & ": Final Walkthrough 3, Closing 7"}, seen)
+    End Sub
+
     ' Tools, Outlook: Export Appointments puts the calendar's appointment into Outlook (the stand-in's folders under a
     ' fresh user folder).
     <Fact>

@@ -17,6 +17,18 @@ Public Class PropertyDialogTests
         view(column, row).Value = text
     End Sub
 
+    ' A cell of a list typed into as a user types (the cell made current, its editor given the text) and left with
+    ' Tab, as the grid takes that key from the keyboard.
+    Friend Shared Sub TypeAndTab(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String)
+        Dim view As DataGridView = CType(list, Control).Controls.OfType(Of DataGridView)().Single()
+        view.Focus()
+        view.CurrentCell = view(column, row)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New KeyEventArgs(Keys.Tab)})
+        Application.DoEvents()
+    End Sub
+
     ' The rows a list shows on the screen.
     Private Shared Function Shown(ByVal list As Object) As Integer
         Return CType(list, Control).Controls.OfType(Of DataGridView)().Single().RowCount
@@ -92,6 +104,44 @@ Public Class PropertyDialogTests
         Dim failed As List(Of String) = WindowsOpenTests.Failures(openings, drive)
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.Equal({"expenses shown 2", "1 Expense Entry(ies) $3,000", "units shown 1", "1 Unit(s) $14,400.00", "reserves $5,200", "$3,000 $14,400 $5,200"}, seen)
+    End Sub
+
+    ' Two expenses typed into the blank row, each cell left with Tab, are kept with their amounts and totalled, a new
+    ' blank row following each; saved with the property, they are there when it is opened again.
+    <Fact>
+    Public Sub ExpensesTypedWithTabAreKeptAndTotalled()
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Expense test " & New Random().Next(100000, 999999)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim seen As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(ExpenseForm), Sub(f)
+                                       Dim list As Object = Member(f, "gexExpenses")
+                                       Try
+                                           For Each typed As String() In {({"Real Estate Taxes", "3000"}), ({"Insurance", "1200"})}
+                                               Dim row As Integer = CType(list, Janus.Windows.GridEX.GridEX).RecordCount - 1
+                                               TypeAndTab(list, row, "Expense", typed(0))
+                                               TypeAndTab(list, row, CStr(Now.Year), typed(1))
+                                           Next
+                                           seen.Add(Member(f, "lblExpensesCount").Text & " " & Member(f, "txtTotalCurrentExpenses").Text)
+                                       Finally
+                                           Save(f)
+                                       End Try
+                                   End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"the expenses", Sub()
+                                 Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                                 EventHandlerTests.Click(window, "cmdExpenses")
+                                 EventHandlerTests.Click(window, "cmdSave")
+                             End Sub},
+            {"the property again", Sub()
+                                       Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                                       Dim list As Janus.Windows.GridEX.GridEX = Member(window, "gexExpenses")
+                                       seen.Add(String.Join(", ", list.GetRows().Select(Function(r) r.Cells("Expense").Text).Where(Function(t) t <> "")) & " " & Member(window, "txtTotalCurrentExpenses").Text)
+                                   End Sub}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"2 Expense Entry(ies) $4,200", "Insurance, Real Estate Taxes $4,200"}, seen)
     End Sub
 
     ' Cancel in the rent roll's import dialog, which ends it by Dispose alone, leaves the rent roll usable.

@@ -235,8 +235,12 @@ namespace Janus.Windows.GridEX
             syncing = true;
             try
             {
-                view.RowCount = 0;
-                view.RowCount = rows.Count;
+                // The view keeps its rows, and its current cell in them, and takes the new count: it may be on its way to
+                // another cell with an edit committed on the way (whose handlers refetch), and a row taken from under it
+                // leaves it on a cell it no longer holds. Rows it has too many then go once that move is over.
+                if (pushing && rows.Count < view.RowCount && IsHandleCreated) BeginInvoke(new Action(() => { if (view.RowCount > rows.Count) Refetch(); }));
+                else view.RowCount = rows.Count;
+                view.Invalidate();
             }
             finally { syncing = false; }
             current = rows.Count == 0 ? -1 : Math.Max(0, Math.Min(current, rows.Count - 1));
@@ -534,6 +538,8 @@ namespace Janus.Windows.GridEX
             var args = new UpdatingCellEventArgs(col, initial, value);
             UpdatingCell?.Invoke(this, args);
             if (args.Cancel) return false;
+            // The handler may have added the new-record row (UpdateData): the value goes into the record it became.
+            if (row.addedAs != null) row = rows.FirstOrDefault(r => Equals(r.DataRow, row.addedAs)) ?? row;
             try { row.SetValue(col, args.Value); }
             catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is ArgumentException || ex is OverflowException) { return false; }
             DataChanged = true;
@@ -595,7 +601,7 @@ namespace Janus.Windows.GridEX
             // The handler may have canceled the row's edit itself (CancelCurrentEdit).
             if (row.pending == null) return;
             var values = row.pending; row.pending = null;
-            var item = bl.AddNew();
+            var item = row.addedAs = bl.AddNew();
             var added = new GridEXRow(this, RowType.Record, item);
             foreach (var kv in values) { var c = rootTable.Columns[kv.Key]; if (c != null) added.SetValue(c, kv.Value); }
             (item as IEditableObject)?.EndEdit();

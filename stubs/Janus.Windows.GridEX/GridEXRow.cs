@@ -14,6 +14,7 @@ namespace Janus.Windows.GridEX
     {
         internal readonly GridEX grid;
         internal Dictionary<string, object> pending; // values typed into the new-record row
+        internal object addedAs; // the bound item the new-record row was added as
         internal bool formatted; // FormattingRow has been raised for the row as it now stands
         /// <summary>For a group header row, the caption it shows (column caption and value).</summary>
         public string GroupCaption { get; internal set; } = "";
