@@ -83,10 +83,9 @@ Public Class SRToSRDataExportTests
             da.SaveProperty(prop)
         Next
 
-        ' The network user, and the team settings a first start of the network program leaves.
+        ' The network user.
         Use(newinfo)
         Call (New SRBusinessLogic.SRBLUserSecurity).CreateUser("agent", "secret", "User", New ZallaLix.clsAddressBookIndividual, True, "", "")
-        Scalar(newinfo.DBDatabase, "INSERT INTO tblAdminTeamSettings (EnableTeams, FilterByTeams) VALUES (@p0, @p1)", False, False)
         Use(oldinfo)
 
         Assert.True(Global.SRVB6DataImport.SRToSRDataExport.CheckDBVersion(oldinfo, newinfo))
