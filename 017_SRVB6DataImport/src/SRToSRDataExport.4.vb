@@ -226,11 +226,16 @@ Partial Public Class SRToSRDataExport
                 CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PropertyUC_FK = pPhaseTwo.PropertyUC
                 pPhaseTwo.DealBrokerageCollection.Item(j).DealBrokeragePropertyUC_FK = pPhaseTwo.PropertyUC
                 ' Only brokerage deals carry price analysis and additional sale info. Their UCs
-                ' and their deal FKs are zeroed here.
-                CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PriceAnalysis.PriceAnalysisUC = CStr(0)
-                CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PriceAnalysis.PriceAnalysisDealUC_FK = CStr(0)
-                CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).AdditionalSaleInfo.AdditionalSaleInfoUC = CStr(0)
-                CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).AdditionalSaleInfo.AdditionalSaleInfoDealUC_FK = CStr(0)
+                ' and their deal FKs are zeroed here; a deal that has neither row (the deals the
+                ' program saves have none, and the deal is read with Nothing) is copied without.
+                If CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PriceAnalysis IsNot Nothing Then
+                    CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PriceAnalysis.PriceAnalysisUC = CStr(0)
+                    CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).PriceAnalysis.PriceAnalysisDealUC_FK = CStr(0)
+                End If
+                If CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).AdditionalSaleInfo IsNot Nothing Then
+                    CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).AdditionalSaleInfo.AdditionalSaleInfoUC = CStr(0)
+                    CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).AdditionalSaleInfo.AdditionalSaleInfoDealUC_FK = CStr(0)
+                End If
                 pPhaseTwo.DealBrokerageCollection.Item(j).MarkToSave = True
                 CType(pPhaseTwo.DealBrokerageCollection.Item(j), ZallaLix.clsDeal).DealWhoEntered = spec.NewUserLogin
                 pPhaseTwo.DealBrokerageCollection.Item(j).DealBrokerageWhoEnteredUserLogin_FK = spec.NewUserLogin
