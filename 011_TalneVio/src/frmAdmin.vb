@@ -71,7 +71,8 @@ Public Class frmAdmin
             ' cmdExportData_Click chooses its target form by this exact caption, so changing the
             ' text changes what the button opens.
             thisform.lblExport.Text = "Export data to a Network version of Simple"
-            thisform.cmdExportData.Text = "Export Data"
+            ' A database that has received an export (its tblSRImports rows) offers their undo instead.
+            thisform.cmdExportData.Text = IIf(Val(Global.TalneVio.Global.Functions.Data.GetDataFromSql("SELECT COUNT(*) FROM tblSRImports")) > 0, "View Imports", "Export Data")
         End If
 
         If thisform.hideDBOptions Then
