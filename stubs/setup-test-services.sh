@@ -14,6 +14,18 @@ if [ -f "$sqlstub_exe" ]; then
   done
   export SQLSTUB_PORT SQLSTUB_DATA
 
+  # A second stand-in, another computer's data server (the network database an export goes to), on its own free
+  # port and folder; the tests read its port from SQLSTUB2_PORT and install into it what they need.
+  SQLSTUB2_DATA=$(mktemp -d /tmp/sqlstub.XXXXXX)
+  mono "$sqlstub_exe" 0 "$SQLSTUB2_DATA" >"$SQLSTUB2_DATA/server.log" 2>&1 & pids+=($!)
+  SQLSTUB2_PORT=
+  for _ in $(seq 1 200); do
+    SQLSTUB2_PORT=$(sed -n 's/.*listening on 127\.0\.0\.1:\([0-9]*\).*/\1/p' "$SQLSTUB2_DATA/server.log")
+    [ -n "$SQLSTUB2_PORT" ] && break
+    sleep 0.1
+  done
+  export SQLSTUB2_PORT
+
   # Database install (the installer, 010) goes here, against Data Source=127.0.0.1,$SQLSTUB_PORT.
   # The program's database (RealEstate2002), installed quietly by the installer (010).
   mono 010_PackageSimpleDBInstDemo/src/bin/Debug/net48/Package.SimpleDBInstDemo.exe /quiet /server:127.0.0.1 \
