@@ -362,8 +362,8 @@ Public Class CommandTests
                                           EventHandlerTests.Click(f, "cmdAddActionPlan")
                                           EventHandlerTests.Member(f, "txtActionPlan").Text = name
                                           For Each typed As String() In {({"Final Walkthrough", "3"}), ({"Closing", "7"})}
-                                              PropertyDialogTests.TypeAndTab(list, list.RecordCount, "Event", typed(0))
-                                              PropertyDialogTests.TypeAndTab(list, list.RecordCount - 1, "Offset", typed(1))
+                                              PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Event", typed(0))
+                                              PropertyDialogTests.TypeAndPress(list, list.RecordCount - 1, "Offset", typed(1))
                                           Next
                                           EventHandlerTests.Click(f, "cmdSave")
                                           Dim plans As ListBox = EventHandlerTests.Member(f, "lstActionPlans")
@@ -376,6 +376,53 @@ Public Class CommandTests
             {"Action Plan Templates", Sub() MenuItem("&Tools", "Action Plan Templates").PerformClick()}}, drive)
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.Equal({name & ": Final Walkthrough 3, Closing 7"}, seen)
+    End Sub
+
+    ' Tools, Admin Options, Customizable Lists: a contact entry type typed into the new row of its list with its class
+    ' type picked from the drop-down, and a state, each ended with Enter, are added and listed when their lists are
+    ' chosen again, with no message on the way.
+    <Fact>
+    Public Sub ToolsAdminListsAddAContactTypeAndAState()
+        LogInWithRights(True)
+        Dim mark As String = CStr(New Random().Next(100000, 999999))
+        Dim seen As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmAdmin), Sub(f) EventHandlerTests.Click(f, "btnDataTables")},
+            {GetType(DatabaseTablesForm), Sub(f)
+                                              Dim lists As ComboBox = EventHandlerTests.Member(f, "cmbTables")
+                                              Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexSelectedTable")
+                                              Dim shown As Func(Of String, String) = Function(name)
+                                                                                          lists.SelectedIndex = lists.FindStringExact(name)
+                                                                                          Return String.Join(", ", list.GetRows().Where(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).Select(Function(r) String.Join(" ", list.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn).Where(Function(c) c.Visible).Select(Function(c) r.Cells(c).Text))).Where(Function(t) t.Contains(mark)))
+                                                                                      End Function
+                                              Try
+                                                  shown("Contact - Entry Types")
+                                                  PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Description", "Surveyor " & mark)
+                                                  PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Code", "Surveyor " & mark)
+                                                  PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Class Type", "Engineer", Keys.Enter)
+                                                  shown("States")
+                                                  PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Initials", "Z" & mark.Substring(0, 1))
+                                                  PropertyDialogTests.TypeAndPress(list, list.RecordCount, "Name", "Zedland " & mark, Keys.Enter)
+                                                  seen.Add(shown("Contact - Entry Types"))
+                                                  seen.Add(shown("States"))
+                                              Finally
+                                                  f.Close()
+                                              End Try
+                                          End Sub}}
+        Dim messages As New List(Of String)
+        ' the demo's level, as the start reads it from the licence (the admin window lists the options of its level)
+        Dim level As Integer = ZallaLix.clsSYSATRAGlobal.SoftwareLevel
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic
+        Dim failed As List(Of String)
+        Try
+            failed = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+                {"Admin Options", Sub() MenuItem("&Tools", "Admin Options...").PerformClick()}}, drive, messages)
+        Finally
+            ZallaLix.clsSYSATRAGlobal.SoftwareLevel = level
+        End Try
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Empty(messages)
+        Assert.Equal({"Surveyor " & mark & " Surveyor " & mark & " Engineer False", "Z" & mark.Substring(0, 1) & " Zedland " & mark}, seen)
     End Sub
 
     ' Tools, Outlook: Export Appointments puts the calendar's appointment into Outlook (the stand-in's folders under a

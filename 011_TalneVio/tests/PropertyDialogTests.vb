@@ -17,15 +17,19 @@ Public Class PropertyDialogTests
         view(column, row).Value = text
     End Sub
 
-    ' A cell of a list typed into as a user types (the cell made current, its editor given the text) and left with
-    ' Tab, as the grid takes that key from the keyboard.
-    Friend Shared Sub TypeAndTab(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String)
+    ' A cell of a list typed into as a user types (the cell made current, its editor given the text; a drop-down list's
+    ' item picked) and left with Tab or another key, as the grid takes that key from the keyboard.
+    Friend Shared Sub TypeAndPress(ByVal list As Object, ByVal row As Integer, ByVal column As String, ByVal text As String, Optional ByVal key As Keys = Keys.Tab)
         Dim view As DataGridView = CType(list, Control).Controls.OfType(Of DataGridView)().Single()
         view.Focus()
         view.CurrentCell = view(column, row)
         view.BeginEdit(True)
-        view.EditingControl.Text = text
-        GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New KeyEventArgs(Keys.Tab)})
+        If TypeOf view.EditingControl Is ComboBox AndAlso CType(view.EditingControl, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
+            CType(view.EditingControl, ComboBox).SelectedIndex = CType(view.EditingControl, ComboBox).FindStringExact(text)
+        Else
+            view.EditingControl.Text = text
+        End If
+        GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {key})
         Application.DoEvents()
     End Sub
 
@@ -121,8 +125,8 @@ Public Class PropertyDialogTests
                                        Try
                                            For Each typed As String() In {({"Real Estate Taxes", "3000"}), ({"Insurance", "1200"})}
                                                Dim row As Integer = CType(list, Janus.Windows.GridEX.GridEX).RecordCount - 1
-                                               TypeAndTab(list, row, "Expense", typed(0))
-                                               TypeAndTab(list, row, CStr(Now.Year), typed(1))
+                                               TypeAndPress(list, row, "Expense", typed(0))
+                                               TypeAndPress(list, row, CStr(Now.Year), typed(1))
                                            Next
                                            seen.Add(Member(f, "lblExpensesCount").Text & " " & Member(f, "txtTotalCurrentExpenses").Text)
                                        Finally

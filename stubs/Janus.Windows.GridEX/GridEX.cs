@@ -28,12 +28,18 @@ namespace Janus.Windows.GridEX
 
         public GridEX()
         {
-            view = new DataGridView
+            view = new GridView
             {
                 Dock = DockStyle.Fill, VirtualMode = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 AllowUserToResizeRows = false, SelectionMode = DataGridViewSelectionMode.FullRowSelect, MultiSelect = false,
                 AutoGenerateColumns = false, BorderStyle = System.Windows.Forms.BorderStyle.None,
                 BackgroundColor = SystemColors.Window, RowHeadersWidth = 24
+            };
+            ((GridView)view).EnterAdds = () =>
+            {
+                if (!view.IsCurrentCellInEditMode || GetRow()?.RowType != RowType.NewRecord) return false;
+                UpdateData();
+                return true;
             };
             Controls.Add(view);
             view.CellValueNeeded += View_CellValueNeeded;
@@ -104,6 +110,14 @@ namespace Janus.Windows.GridEX
             Layouts = new GridEXLayoutCollection(this);
             DropDowns = new GridEXDropDownCollection();
             SelectedItems = new GridEXSelectedItemCollection(this);
+        }
+
+        /// <summary>The view: Enter that ends an edit in the new-record row adds the record as well (the view takes that Enter
+        /// itself, and no KeyDown follows).</summary>
+        private sealed class GridView : DataGridView
+        {
+            internal Func<bool> EnterAdds;
+            protected override bool ProcessDialogKey(Keys keyData) => (keyData == Keys.Enter && EnterAdds()) || base.ProcessDialogKey(keyData);
         }
 
         #region Events
@@ -198,7 +212,7 @@ namespace Janus.Windows.GridEX
                     foreach (PropertyDescriptor p in props)
                     {
                         if (typeof(IList).IsAssignableFrom(p.PropertyType) && !(p.PropertyType == typeof(byte[]))) continue;
-                        var col = new GridEXColumn(p.Name) { Caption = table?.Columns[p.Name]?.Caption ?? p.DisplayName };
+                        var col = new GridEXColumn(p.Name) { Caption = p.DisplayName };
                         if (p.PropertyType == typeof(bool)) { col.ColumnType = ColumnType.CheckBox; col.EditType = EditType.CheckBox; }
                         rootTable.Columns.Add(col);
                     }
@@ -319,7 +333,7 @@ namespace Janus.Windows.GridEX
                     else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
                     else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
                     // A combo not limited to its list takes typed text (a text column that suggests the list's texts); the others pick from it.
-                    else if (c.HasValueList && (c.EditType == EditType.DropDownList || (c.EditType == EditType.Combo && c.LimitToList)))
+                    else if (c.PicksFromList)
                     {
                         var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
                         foreach (var i in c.ValueList) if (!cb.Items.Contains(i.Text)) cb.Items.Add(i.Text);
@@ -597,7 +611,8 @@ namespace Janus.Windows.GridEX
             if (row == null || !(list is IBindingList bl)) return;
             var cancel = new CancelEventArgs();
             AddingRecord?.Invoke(this, cancel);
-            if (cancel.Cancel) { row.pending = null; RowEditCanceled?.Invoke(this, new RowActionEventArgs(row)); view.Invalidate(); return; }
+            // Refused, the row keeps what was typed, for the user to correct (CancelCurrentEdit drops it).
+            if (cancel.Cancel) return;
             // The handler may have canceled the row's edit itself (CancelCurrentEdit).
             if (row.pending == null) return;
             var values = row.pending; row.pending = null;

@@ -83,8 +83,8 @@ namespace Janus.Windows.GridEX
     public class GridEXColumn
     {
         internal GridEXTable table;
-        public GridEXColumn() { }
-        internal GridEXColumn(string key) { Key = key; DataMember = key; Caption = key; }
+        public GridEXColumn() { ValueList = new GridEXValueListItemCollection { Changed = () => { if (PicksFromList) table?.ColumnsChanged(); } }; }
+        internal GridEXColumn(string key) : this() { Key = key; DataMember = key; Caption = key; }
         public string Key { get; set; } = "";
         /// <summary>The bound field the column shows.</summary>
         public string DataMember { get; set; } = "";
@@ -105,7 +105,9 @@ namespace Janus.Windows.GridEX
         public string FormatString { get; set; } = "";
         public bool HasValueList { get; set; }
         public bool LimitToList { get; set; }
-        public GridEXValueListItemCollection ValueList { get; } = new GridEXValueListItemCollection();
+        public GridEXValueListItemCollection ValueList { get; }
+        /// <summary>The cell picks from the value list (a drop-down list), whose items are then made again as it changes.</summary>
+        internal bool PicksFromList => HasValueList && (EditType == EditType.DropDownList || (EditType == EditType.Combo && LimitToList));
         public GridEXDropDown DropDown { get; set; }
         /// <summary>False for a column no field is behind (its cells are set by the code).</summary>
         public bool Bound { get; set; } = true;
