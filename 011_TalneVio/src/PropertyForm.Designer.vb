@@ -78,6 +78,7 @@ Partial Class PropertyForm
         Me.cmdPrint = New SRCustomControls.SRButton
         Me.cmdSave = New SRCustomControls.SRButton
         Me.cmdClose = New SRCustomControls.SRButton
+        Me.fvCustomAttributes = New TalneVio.FieldValueContainerControl
         CType(Me.BackPanel, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BackPanel.SuspendLayout()
         CType(Me.gexRentRoll, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -147,6 +148,7 @@ Partial Class PropertyForm
         Me.BackPanel.Controls.Add(Me.cmdPrint)
         Me.BackPanel.Controls.Add(Me.cmdSave)
         Me.BackPanel.Controls.Add(Me.cmdClose)
+        Me.BackPanel.Controls.Add(Me.fvCustomAttributes)
         Me.BackPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BackPanel.FrameStyle = Janus.Windows.EditControls.FrameStyle.None
         Me.BackPanel.Location = New System.Drawing.Point(0, 0)
@@ -633,10 +635,16 @@ Partial Class PropertyForm
         Me.cmdClose.TabIndex = 60
         Me.cmdClose.Text = "Close"
         '
+        'fvCustomAttributes
+        '
+        Me.fvCustomAttributes.Location = New System.Drawing.Point(744, 12)
+        Me.fvCustomAttributes.Name = "fvCustomAttributes"
+        Me.fvCustomAttributes.Size = New System.Drawing.Size(252, 796)
+        '
         'PropertyForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(744, 820)
+        Me.ClientSize = New System.Drawing.Size(1000, 820)
         Me.Controls.Add(Me.BackPanel)
         Me.Name = "PropertyForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -708,4 +716,5 @@ Partial Class PropertyForm
     Friend WithEvents cmdPrint As SRCustomControls.SRButton
     Friend WithEvents cmdSave As SRCustomControls.SRButton
     Friend WithEvents cmdClose As SRCustomControls.SRButton
+    Friend WithEvents fvCustomAttributes As FieldValueContainerControl
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The record window of one property: its address, size and main contact, and its rent roll,
+''' The record window of one property: its address, size, main contact and custom fields, and its rent roll,
 ''' expenses, other income, closing costs and replacement reserves. The rent roll, expense, income
 ''' and closing-cost collections are shown as tables; RentRollForm, ExpenseForm, AddIncomeForm,
 ''' ClosingCostsForm and ReplacementReservesForm edit copies of them and hand them back here. They
@@ -15,7 +15,7 @@ Partial Public Class PropertyForm
     Dim objProperty As SRBusinessLogic.SRBLProperty
     ''' <summary>
     ''' The loaded property. Only its main row and the financial, rent roll, expense, income,
-    ''' closing-cost and transactions parts are loaded, so a save writes only those.
+    ''' closing-cost, transactions and custom field parts are loaded, so a save writes only those.
     ''' </summary>
     Public prop As ZallaLix.clsProperty
     Dim DataLoading As Boolean
@@ -96,6 +96,8 @@ Partial Public Class PropertyForm
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eIncome)
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eClosingCosts)
         objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eTransactions)
+        objProperty.InitializePart(prop, ZallaLix.clsProperty.eParts.eCustomFields)
+        fvCustomAttributes.SetupNewControl(FenriLio.Enums.eTables.ePropertyTable, mUniqueCode, {prop.PropertyClassificationUC_FK & ""}, prop.CustomAttributeCollection)
 
         RefreshAllContactCombos()
         txtFileAsName.Text = prop.PropertyFileAsName & ""
@@ -505,6 +507,7 @@ Partial Public Class PropertyForm
         prop.ExpensesCollection = DataTableToExpenses(ExpenseColDataTable, prop.ExpensesCollection)
         prop.AddIncomeCollection = DataTableToAddIncome(AddIncomeColDataTable)
         prop.ClosingCostsCollection = DataTableToClosingCosts(ClosingCostsColDataTable)
+        fvCustomAttributes.FillCustomAttributeCollectionObject(Nothing)
 
         If Not objProperty.SaveProperty(prop) Then Return False
         chkPropertyFinancialMarkToSave.Checked = False
@@ -551,7 +554,7 @@ Partial Public Class PropertyForm
         End If
     End Sub
 
-    Private Sub DataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFileAsName.TextChanged, txtStreetNumber.TextChanged, txtStreetName.TextChanged, txtCity.TextChanged, txtState.TextChanged, txtZip.TextChanged, txtNumSqFt.TextChanged, txtNumUnits.TextChanged, cmbMainContact.SelectedValueChanged
+    Private Sub DataChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFileAsName.TextChanged, txtStreetNumber.TextChanged, txtStreetName.TextChanged, txtCity.TextChanged, txtState.TextChanged, txtZip.TextChanged, txtNumSqFt.TextChanged, txtNumUnits.TextChanged, cmbMainContact.SelectedValueChanged, fvCustomAttributes.ChangedItems
         If Not DataLoading Then cmdSave.Enabled = True
     End Sub
 #End Region

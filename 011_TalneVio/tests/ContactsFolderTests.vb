@@ -150,6 +150,72 @@ Public Class ContactsFolderTests
         Next
     End Sub
 
+    ' Admin Options' Custom Fields: a field of each data type the field window offers is added for contacts (a
+    ' lookup field on a list) and one for properties; each shows in the contact and the property window, and what
+    ' is typed there is there again when the window is opened again.
+    <Fact>
+    Public Sub CustomFieldsAreSetUpShownAndKeepTheirValues()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim contactUC As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Cy", .LastName = "C" & userID, .FileAs = "C" & userID & ", Cy", .WhoEntered = userID})
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Custom " & userID}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Dim list As New ZallaLix.clsCustomAttributeFieldLookupList With {.CustomAttributeFieldLookupListName = "List " & userID}
+        Call (New SRBusinessLogic.SRBLCustomAttributeFieldLookupList).SaveCustomAttributeFieldLookupList(list)
+        Dim main As MainForm = ContactsFolder()
+        Dim types As New List(Of String), made As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmAdmin), Sub(f)
+                                    EventHandlerTests.Click(f, "cmdCustomFields")
+                                    f.Close()
+                                End Sub},
+            {GetType(CustomFieldTableClassificationSetupForm), Sub(f)
+                                                                   Do
+                                                                       EventHandlerTests.Click(f, "cmdAdd")
+                                                                   Loop Until made.Count = types.Count
+                                                                   EventHandlerTests.Member(f, "cmbChooseTable").SetComboSelectionValue(CStr(FenriLio.Enums.eTables.ePropertyTable))
+                                                                   EventHandlerTests.Click(f, "cmdAdd")
+                                                                   EventHandlerTests.Click(f, "cmdExit")
+                                                               End Sub},
+            {GetType(CustomFieldChooseFieldsForm), Sub(f) EventHandlerTests.Click(f, "cmdNewField")},
+            {GetType(CustomFieldSetupForm), Sub(f)
+                                                Dim offered As DataTable = EventHandlerTests.Member(f, "cmbDataType").DataSource
+                                                If types.Count = 0 Then types.AddRange(offered.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Value") & "")).Where(Function(v) v <> ""))
+                                                EventHandlerTests.Member(f, "txtFieldName").Text = "F" & made.Count & " " & userID
+                                                EventHandlerTests.Member(f, "cmbDataType").SetComboSelectionValue(types(made.Count Mod types.Count))
+                                                If EventHandlerTests.Member(f, "gbLookupList").Visible Then EventHandlerTests.Member(f, "cmbLookupList").SetComboSelectionValue(list.CustomAttributeFieldLookupListUC)
+                                                made.Add("F" & made.Count & " " & userID)
+                                                EventHandlerTests.Click(f, "cmdSave")
+                                            End Sub}}
+        Answering(DialogResult.OK, New List(Of String), Sub() Driving(drive, Sub() CommandTests.MenuItem("&Tools", "Admin Options...").PerformClick()))
+        Assert.Equal(11, made.Count)
+
+        ' a window's boxes of these fields by name: typed, saved, and shown again in the window opened again
+        Dim boxes = Function(f As Form)
+                        Dim c As Control.ControlCollection = CType(EventHandlerTests.Member(EventHandlerTests.Member(f, "fvCustomAttributes"), "pnlFields"), Control).Controls
+                        Return Enumerable.Range(0, c.Count \ 2).Where(Function(i) made.Contains(c(2 * i).Text)).ToDictionary(Function(i) c(2 * i).Text, Function(i) c(2 * i + 1))
+                    End Function
+        Dim values As New List(Of String)
+        Dim contact As ContactForm = OpenFromTheList(main, contactUC)
+        Assert.Equal(made.Take(10), boxes(contact).Keys)
+        For Each box As Control In boxes(contact).Values
+            values.Add("1" & values.Count)
+            box.Text = values.Last()
+        Next
+        Assert.True(contact.SaveContactInfo())
+        contact.Close()
+        Assert.Equal(values, boxes(OpenFromTheList(main, contactUC)).Values.Select(Function(b) b.Text))
+        Dim propertyWindow = Function() As PropertyForm
+                                 PropertyForm.OpenForm(CLng(prop.PropertyUC))
+                                 Return Application.OpenForms.OfType(Of PropertyForm)().Single()
+                             End Function
+        Dim window As PropertyForm = propertyWindow()
+        Assert.Equal({made(10)}, boxes(window).Keys)
+        boxes(window)(made(10)).Text = "Corner lot"
+        EventHandlerTests.Click(window, "cmdSave")
+        window.Close()
+        Assert.Equal("Corner lot", boxes(propertyWindow())(made(10)).Text)
+    End Sub
+
     ' The contacts list's row of the contact made current and opened by Open.
     Private Shared Function OpenFromTheList(ByVal main As MainForm, ByVal uc As Integer) As ContactForm
         Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX

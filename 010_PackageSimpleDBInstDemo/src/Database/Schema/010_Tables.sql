@@ -746,10 +746,7 @@ CREATE TABLE [dbo].[tblCustomAttributeFields] (
 	[CustomAttributeFieldName] varchar(50) NULL,
 	[CustomAttributeFieldDataTypeUC_FK] int NULL,
 	[CustomAttributeFieldLookupListUC_FK] int NULL,
-	[CustomAttributeFieldWhoEntered] varchar(100) NULL,
-	[CustomAttributeFieldTableuc_fk] int NULL,
-	[CustomAttributeFieldClassificationUC_FK] int NULL,
-	[CustomAttributeFieldDefault] bit NULL DEFAULT 0
+	[CustomAttributeFieldWhoEntered] varchar(100) NULL
 )
 GO
 
