@@ -44,7 +44,7 @@ Public Class ActionPlan
 
         Select Case DealType
             Case eDealTypes.eAllDeals
-                DealTypeTable = eTables.eBuyerLinkTable
+                DealTypeTable = eTables.eContactTable
             Case eDealTypes.eFinancingDeal
                 DealTypeTable = eTables.eDevelopmentTable
             Case eDealTypes.eBrokerageDeal

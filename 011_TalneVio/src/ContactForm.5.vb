@@ -443,7 +443,10 @@ SkipFill:
         GetActionPlansFromTemplate()
         cmbActionPlans.Visible = False
         cmbActionPlans.Enabled = False
+        ' Clearing the choice raises this event again, with no template to apply.
+        DataLoading = True
         cmbActionPlans.SelectedValue = ""
+        DataLoading = False
         cmdExport.Enabled = True
         cmdExportExcel.Enabled = True
         cmdPrintPS.Enabled = True

@@ -38,13 +38,15 @@ Public Class frmEmailOptions
     ''' <summary>
     ''' recorduc is the record the e-mail is about and contactucs the contacts it goes to (a comma
     ''' list). A templateuc above 0 fills subject and message from that e-mail template, whose field
-    ''' codes are then filled per contact on sending. reportpath is a report file to attach.
+    ''' codes are then filled per contact on sending; Email and Document Processing hands an action
+    ''' plan step's template as steptemplateuc. reportpath is a report file to attach.
     ''' dealuc, when set, is the deal the record belongs to. whichemail chooses the contacts'
     ''' first, second or third address (0: the first that exists). sendnow sends at once.
     ''' </summary>
     Public Sub openEmailOptions(ByVal comingfrom As comingFromForms, ByVal recorduc As Long, ByVal contactucs As String, _
                                 ByVal templateuc As Long, ByVal reportpath As String, ByVal dealuc As Long, _
-                                ByVal useruc As Long, ByVal sendnow As Boolean, ByVal whichemail As Integer, ByVal reportname As String)
+                                ByVal steptemplateuc As Long, ByVal sendnow As Boolean, ByVal whichemail As Integer, ByVal reportname As String)
+        If templateuc = 0 Then templateuc = steptemplateuc
         mComingFrom = comingfrom
         RecordUC = recorduc
         ReportPath = reportpath & ""

@@ -113,7 +113,7 @@ Public Class frmEmailProgress
                 strCheckSentString = Replace(";" & f.txtEmailAddressTo.Text & ";", ";" & ToEmailAddress & ";", ";")
 
                 ' Strip the wrapping ";" added above from each end.
-                If Len(strCheckSentString) > 1 Then strCheckSentString = Microsoft.VisualBasic.Left(strCheckSentString, Len(strCheckSentString) - 1)
+                If Len(strCheckSentString) > 0 Then strCheckSentString = Microsoft.VisualBasic.Left(strCheckSentString, Len(strCheckSentString) - 1)
                 If Len(strCheckSentString) > 1 Then strCheckSentString = Microsoft.VisualBasic.Right(strCheckSentString, Len(strCheckSentString) - 1)
                 f.txtEmailAddressTo.Text = strCheckSentString
 

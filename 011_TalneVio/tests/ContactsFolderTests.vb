@@ -217,7 +217,7 @@ Public Class ContactsFolderTests
     End Sub
 
     ' The contacts list's row of the contact made current and opened by Open.
-    Private Shared Function OpenFromTheList(ByVal main As MainForm, ByVal uc As Integer) As ContactForm
+    Friend Shared Function OpenFromTheList(ByVal main As MainForm, ByVal uc As Integer) As ContactForm
         Dim grid As Janus.Windows.GridEX.GridEX = CType(main.CurrentContentView, GridEXView).GridEX
         grid.Row = Rows(main).Single(Function(r) r.Cells("ABookUniqueCode").Text = CStr(uc)).Position
         Command(main, "&Open").PerformClick()

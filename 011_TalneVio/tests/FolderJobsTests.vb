@@ -18,7 +18,7 @@ Public Class FolderJobsTests
     End Function
 
     ' A button of a dialog by its text (the file dialog's Open, the input box's OK).
-    Private Shared Sub ClickButton(ByVal f As Form, ByVal text As String)
+    Friend Shared Sub ClickButton(ByVal f As Form, ByVal text As String)
         AllControls(f).OfType(Of Button).Single(Function(b) b.Text = text).PerformClick()
     End Sub
 

@@ -315,31 +315,33 @@ namespace Janus.Windows.GridEX
 
         /// <summary>Shows the visible columns of the root table, in Position order.</summary>
         internal void RebuildColumns() => RebuildColumns(false);
+        private bool beginning;
 
         private void RebuildColumns(bool deferred)
         {
             if (suspend > 0 || rootTable == null) return;
             // Not under an edit being committed (a value list filled again by the edit's own events): the columns are made after it.
             if (pushing && IsHandleCreated && !deferred) { BeginInvoke(new Action(() => RebuildColumns(true))); return; }
+            var wanted = rootTable.Columns.Where(c => c.Visible).OrderBy(c => c.Position).ThenBy(c => c.Index).ToList();
+            // Under the EditingCell of an edit beginning (its handler sets the column's edit type and fills its value list),
+            // columns that keep their kind are refreshed in place, so that the edit goes on.
+            if (beginning && wanted.Count == view.Columns.Count && wanted.Select((c, i) => view.Columns[i].Tag == c && view.Columns[i].GetType() == NewColumn(c).GetType()).All(x => x))
+            {
+                for (int i = 0; i < wanted.Count; i++)
+                {
+                    view.Columns[i].ReadOnly = wanted[i].EditType == EditType.NoEdit;
+                    if (view.Columns[i] is DataGridViewComboBoxColumn cb) { cb.Items.Clear(); cb.Items.AddRange(((DataGridViewComboBoxColumn)NewColumn(wanted[i])).Items.Cast<object>().ToArray()); }
+                }
+                return;
+            }
             if (view.IsCurrentCellInEditMode) view.EndEdit();
             syncing = true;
             try
             {
                 view.Columns.Clear();
-                foreach (var c in rootTable.Columns.Where(c => c.Visible).OrderBy(c => c.Position).ThenBy(c => c.Index))
+                foreach (var c in wanted)
                 {
-                    DataGridViewColumn dc;
-                    if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
-                    else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
-                    else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
-                    // A combo not limited to its list takes typed text (a text column that suggests the list's texts); the others pick from it.
-                    else if (c.PicksFromList)
-                    {
-                        var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
-                        foreach (var i in c.ValueList) if (!cb.Items.Contains(i.Text)) cb.Items.Add(i.Text);
-                        dc = cb;
-                    }
-                    else dc = new DataGridViewTextBoxColumn();
+                    var dc = NewColumn(c);
                     dc.Name = c.Key; dc.HeaderText = c.Caption; dc.Width = Math.Max(c.Width, 5); dc.Tag = c;
                     dc.SortMode = DataGridViewColumnSortMode.Programmatic;
                     dc.ReadOnly = c.EditType == EditType.NoEdit;
@@ -349,13 +351,31 @@ namespace Janus.Windows.GridEX
                     view.Columns.Add(dc);
                 }
                 view.ColumnHeadersVisible = ColumnHeaders != InheritableBoolean.False;
-                view.ReadOnly = AllowEdit == InheritableBoolean.False;
+                view.ReadOnly = !Editable;
                 // Clearing the view's columns cleared its rows as well: they are shown again.
                 if (view.Columns.Count > 0 && view.RowCount != rows.Count) view.RowCount = rows.Count;
             }
             finally { syncing = false; }
             PushSelection();
             view.Invalidate();
+        }
+
+        // The view's column for a column of the root table, by its kind.
+        private static DataGridViewColumn NewColumn(GridEXColumn c)
+        {
+            DataGridViewColumn dc;
+            if (c.ColumnType == ColumnType.CheckBox || c.EditType == EditType.CheckBox) dc = new DataGridViewCheckBoxColumn();
+            else if (c.ColumnType == ColumnType.Image) { dc = new DataGridViewImageColumn { ValuesAreIcons = false }; dc.DefaultCellStyle.NullValue = null; }
+            else if (c.ColumnType == ColumnType.Link) dc = new DataGridViewLinkColumn();
+            // A combo not limited to its list takes typed text (a text column that suggests the list's texts); the others pick from it.
+            else if (c.PicksFromList)
+            {
+                var cb = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
+                foreach (var i in c.ValueList) if (!cb.Items.Contains(i.Text)) cb.Items.Add(i.Text);
+                dc = cb;
+            }
+            else dc = new DataGridViewTextBoxColumn();
+            return dc;
         }
         #endregion
 
@@ -565,9 +585,10 @@ namespace Janus.Windows.GridEX
         private void View_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
         {
             var row = rows[e.RowIndex]; var col = ColumnAt(e.ColumnIndex);
-            if (col == null || row.RowType == RowType.GroupHeader || AllowEdit == InheritableBoolean.False) { e.Cancel = true; return; }
+            if (col == null || row.RowType == RowType.GroupHeader || !Editable) { e.Cancel = true; return; }
             var args = new EditingCellEventArgs(col);
-            EditingCell?.Invoke(this, args);
+            beginning = true;
+            try { EditingCell?.Invoke(this, args); } finally { beginning = false; }
             e.Cancel = args.Cancel;
         }
 
@@ -576,6 +597,8 @@ namespace Janus.Windows.GridEX
             var col = ColumnAt(e.ColumnIndex);
             if (col == null || e.RowIndex < 0 || rows[e.RowIndex].RowType == RowType.GroupHeader) return;
             if (current != e.RowIndex) Row = e.RowIndex;
+            // a check box is written as it is clicked, as the Janus grid does (its toggle follows the dirty-state event)
+            if (view.IsCurrentCellInEditMode && view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit);
             if (view.Columns[e.ColumnIndex] is DataGridViewLinkColumn) LinkClicked?.Invoke(this, new ColumnActionEventArgs(col));
         }
 
@@ -709,7 +732,9 @@ namespace Janus.Windows.GridEX
 
         #region Grid-wide settings that act
         private InheritableBoolean allowEdit = InheritableBoolean.Default;
-        public InheritableBoolean AllowEdit { get => allowEdit; set { allowEdit = value; view.ReadOnly = value == InheritableBoolean.False; } }
+        public InheritableBoolean AllowEdit { get => allowEdit; set { allowEdit = value; view.ReadOnly = !Editable; } }
+        // The root table's own AllowEdit, where set, overrides the grid's.
+        private bool Editable => (RootTable != null && RootTable.AllowEdit != InheritableBoolean.Default ? RootTable.AllowEdit : allowEdit) != InheritableBoolean.False;
         private InheritableBoolean allowAddNew = InheritableBoolean.Default;
         public InheritableBoolean AllowAddNew { get => allowAddNew; set { allowAddNew = value; Refetch(); } }
         public InheritableBoolean AllowDelete { get; set; }

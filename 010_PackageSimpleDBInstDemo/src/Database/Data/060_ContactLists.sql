@@ -62,13 +62,16 @@ INSERT INTO tblLeadResponseStatus (LeadResponseStatusUC, LeadResponseStatus, Lea
 INSERT INTO tblLeadResponseStatus (LeadResponseStatusUC, LeadResponseStatus, LeadResponseStatusShowForFollowUp, LeadResponseStatusShowForReturn, ReturnOnResponse) VALUES (2, 'Return', '0', '1', '1');
 GO
 -- The events of a deal's processing schedule and of an action plan, as the program's database update names them when
--- it turns the old schedule's dates into events (SYSATRADatabaseUpdates).
+-- it turns the old schedule's dates into events (SYSATRADatabaseUpdates), and the two whose step sends an e-mail or
+-- makes a document from a template, as the action plan window and Email and Document Processing name them.
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Due Diligence');
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Appraisal Date');
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Enviromental Check Date');
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Engineering Check Date');
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Commitment Expiration Date');
 INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Scheduled Closing Date');
+INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Send Email');
+INSERT INTO tblProcSchedTypes (ProcSchedTypeEvent) VALUES ('Create Document');
 -- The offsets of an action plan's items, which usp_GetActionPlanTemplate reads as days, weeks or months.
 INSERT INTO tblLookupDateOffsetType (LookupDateOffsetTypeName) VALUES ('Days');
 INSERT INTO tblLookupDateOffsetType (LookupDateOffsetTypeName) VALUES ('Weeks');

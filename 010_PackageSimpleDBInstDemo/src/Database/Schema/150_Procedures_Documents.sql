@@ -341,7 +341,8 @@ GO
 -- user that send an email or create a document. The caller reads the columns by position: 0 the tick box, 1 the
 -- event's code, 2 its type, 3 the contact or specific deal, 5 the event, 8 the contact, 9 completed, 10 the
 -- template. @DocType: Documents or Emails, anything else both; completed: done ones; current: open ones dated today
--- or later (or undated); overdue: open ones dated before today.
+-- or later (or undated); overdue: open ones dated before today. Each part filters itself, so that the columns keep
+-- the first part's types (the tick box a bit the caller compares with True).
 CREATE PROCEDURE usp_GetEmailDocList
 	@UserID varchar(100),
 	@OnlyCompleted bit,
@@ -352,34 +353,39 @@ AS
 SET NOCOUNT ON
 DECLARE @Today datetime
 SET @Today = CONVERT(datetime, CONVERT(varchar(10), GETDATE(), 101), 101)
-SELECT * FROM (
-	SELECT CAST(0 AS bit) AS [Select], AP.ABookActionPlanUC AS Hidden_UC, 0 AS Hidden_Type,
-		AP.ABookActionPlanABookUC_FK AS Hidden_RecordUC, AP.ABookActionPlanDate AS [Date], AP.ABookActionPlanEvent AS [Event],
-		AP.ABookActionPlanEMailDocName AS [Document], A.ABookFileAs AS Contact, AP.ABookActionPlanABookUC_FK AS Hidden_ContactUC,
-		ISNULL(AP.ABookActionPlanCompleted, 0) AS Completed, AP.ABookActionPlanEMailDocUC_FK AS Hidden_TemplateUC,
-		CAST(NULL AS varchar(100)) AS [Deal Name], AP.ABookActionPlanWhoEnteredUserLogin_FK AS WhoEntered
-	FROM tblABookActionPlan AP
-		LEFT JOIN tblAddressBook A ON A.ABookUniqueCode = AP.ABookActionPlanABookUC_FK
-	UNION ALL
-	SELECT CAST(0 AS bit), PS.DealProcScheduleUC, PS.DealProcScheduleDealTypeUC_FK, PS.DealProcScheduleRecordUC_FK,
-		PS.DealProcScheduleDate, PS.DealProcScheduleEvent, PS.DealProcScheduleEMailDocName, A.ABookFileAs,
-		PS.DealProcScheduleContactUC_FK, ISNULL(PS.DealProcScheduleCompleted, 0), PS.DealProcScheduleEMailDocUC_FK,
-		D.DealName, PS.DealProcScheduleWhoEnteredUserLogin_FK
-	FROM tblDealProcSchedule PS
-		LEFT JOIN tblAddressBook A ON A.ABookUniqueCode = PS.DealProcScheduleContactUC_FK
-		LEFT JOIN tblDealFinancing DF ON PS.DealProcScheduleDealTypeUC_FK = 1 AND DF.DealFinancingUC = PS.DealProcScheduleRecordUC_FK
-		LEFT JOIN tblDealBrokerage DB ON PS.DealProcScheduleDealTypeUC_FK = 2 AND DB.DealBrokerageUC = PS.DealProcScheduleRecordUC_FK
-		LEFT JOIN tblDealLeasing DLS ON PS.DealProcScheduleDealTypeUC_FK = 3 AND DLS.DealLeasingUC = PS.DealProcScheduleRecordUC_FK
-		LEFT JOIN tblDeal D ON D.DealUC = COALESCE(DF.DealFinancingDealUC_FK, DB.DealBrokerageDealUC_FK, DLS.DealLeasingDealUC_FK)
-) L
-WHERE L.[Event] IN ('Send Email', 'Create Document')
-	AND (ISNULL(@UserID, '') = '' OR L.WhoEntered = @UserID)
+SELECT CAST(0 AS bit) AS [Select], AP.ABookActionPlanUC AS Hidden_UC, 0 AS Hidden_Type,
+	AP.ABookActionPlanABookUC_FK AS Hidden_RecordUC, AP.ABookActionPlanDate AS [Date], AP.ABookActionPlanEvent AS [Event],
+	AP.ABookActionPlanEMailDocName AS [Document], A.ABookFileAs AS Contact, AP.ABookActionPlanABookUC_FK AS Hidden_ContactUC,
+	CAST(ISNULL(AP.ABookActionPlanCompleted, 0) AS bit) AS Completed, AP.ABookActionPlanEMailDocUC_FK AS Hidden_TemplateUC,
+	CAST(NULL AS varchar(100)) AS [Deal Name], AP.ABookActionPlanWhoEnteredUserLogin_FK AS WhoEntered
+FROM tblABookActionPlan AP
+	LEFT JOIN tblAddressBook A ON A.ABookUniqueCode = AP.ABookActionPlanABookUC_FK
+WHERE AP.ABookActionPlanEvent IN ('Send Email', 'Create Document')
+	AND (ISNULL(@UserID, '') = '' OR AP.ABookActionPlanWhoEnteredUserLogin_FK = @UserID)
 	AND (ISNULL(@DocType, '') NOT IN ('Documents', 'Emails')
-		OR (@DocType = 'Documents' AND L.[Event] = 'Create Document') OR (@DocType = 'Emails' AND L.[Event] = 'Send Email'))
-	AND (@OnlyCompleted = 0 OR L.Completed = 1)
-	AND (@OnlyCurrent = 0 OR (L.Completed = 0 AND (L.[Date] IS NULL OR L.[Date] >= @Today)))
-	AND (@OnlyOverdue = 0 OR (L.Completed = 0 AND L.[Date] < @Today))
-ORDER BY L.[Date], L.Hidden_UC
+		OR (@DocType = 'Documents' AND AP.ABookActionPlanEvent = 'Create Document') OR (@DocType = 'Emails' AND AP.ABookActionPlanEvent = 'Send Email'))
+	AND (@OnlyCompleted = 0 OR ISNULL(AP.ABookActionPlanCompleted, 0) = 1)
+	AND (@OnlyCurrent = 0 OR (ISNULL(AP.ABookActionPlanCompleted, 0) = 0 AND (AP.ABookActionPlanDate IS NULL OR AP.ABookActionPlanDate >= @Today)))
+	AND (@OnlyOverdue = 0 OR (ISNULL(AP.ABookActionPlanCompleted, 0) = 0 AND AP.ABookActionPlanDate < @Today))
+UNION ALL
+SELECT CAST(0 AS bit), PS.DealProcScheduleUC, PS.DealProcScheduleDealTypeUC_FK, PS.DealProcScheduleRecordUC_FK,
+	PS.DealProcScheduleDate, PS.DealProcScheduleEvent, PS.DealProcScheduleEMailDocName, A.ABookFileAs,
+	PS.DealProcScheduleContactUC_FK, CAST(ISNULL(PS.DealProcScheduleCompleted, 0) AS bit), PS.DealProcScheduleEMailDocUC_FK,
+	D.DealName, PS.DealProcScheduleWhoEnteredUserLogin_FK
+FROM tblDealProcSchedule PS
+	LEFT JOIN tblAddressBook A ON A.ABookUniqueCode = PS.DealProcScheduleContactUC_FK
+	LEFT JOIN tblDealFinancing DF ON PS.DealProcScheduleDealTypeUC_FK = 1 AND DF.DealFinancingUC = PS.DealProcScheduleRecordUC_FK
+	LEFT JOIN tblDealBrokerage DB ON PS.DealProcScheduleDealTypeUC_FK = 2 AND DB.DealBrokerageUC = PS.DealProcScheduleRecordUC_FK
+	LEFT JOIN tblDealLeasing DLS ON PS.DealProcScheduleDealTypeUC_FK = 3 AND DLS.DealLeasingUC = PS.DealProcScheduleRecordUC_FK
+	LEFT JOIN tblDeal D ON D.DealUC = COALESCE(DF.DealFinancingDealUC_FK, DB.DealBrokerageDealUC_FK, DLS.DealLeasingDealUC_FK)
+WHERE PS.DealProcScheduleEvent IN ('Send Email', 'Create Document')
+	AND (ISNULL(@UserID, '') = '' OR PS.DealProcScheduleWhoEnteredUserLogin_FK = @UserID)
+	AND (ISNULL(@DocType, '') NOT IN ('Documents', 'Emails')
+		OR (@DocType = 'Documents' AND PS.DealProcScheduleEvent = 'Create Document') OR (@DocType = 'Emails' AND PS.DealProcScheduleEvent = 'Send Email'))
+	AND (@OnlyCompleted = 0 OR ISNULL(PS.DealProcScheduleCompleted, 0) = 1)
+	AND (@OnlyCurrent = 0 OR (ISNULL(PS.DealProcScheduleCompleted, 0) = 0 AND (PS.DealProcScheduleDate IS NULL OR PS.DealProcScheduleDate >= @Today)))
+	AND (@OnlyOverdue = 0 OR (ISNULL(PS.DealProcScheduleCompleted, 0) = 0 AND PS.DealProcScheduleDate < @Today))
+ORDER BY [Date], Hidden_UC
 GO
 
 -- Email templates -----------------------------------------------------------------------------------------------
