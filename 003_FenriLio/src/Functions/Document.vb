@@ -109,9 +109,9 @@ Public Class Document
     Public Shared Function GetDirFromFullPath(ByVal path As String) As String
         'Get directory from path.
         Dim s As String, dl As Integer
-        ' Returns everything before the last backslash, e.g. "C:\a\b.txt" gives "C:\a". A path
-        ' with no backslash returns Nothing.
-        dl = InStrRev(path, "\")
+        ' Returns everything before the last backslash (or the system's separator), e.g. "C:\a\b.txt"
+        ' gives "C:\a". A path with neither returns Nothing.
+        dl = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
         If dl > 0 Then
             s = Mid(path, 1, dl - 1)
         End If

@@ -479,11 +479,11 @@ cancelexcelsave:
 
     Public Shared Function GetFileNameFromFullPath(ByVal path As String) As String
         Dim i As Integer
-        i = InStrRev(path, "\")
+        i = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
         If i > 0 Then
             ' Example: "C:\Docs\a.doc" gives i = 8, so it reads from position 9 and returns
             ' "a.doc". The length asked for runs one past the end, which Mid clamps. Returns
-            ' Nothing when the path has no backslash.
+            ' Nothing when the path has no backslash (nor the system's separator).
             GetFileNameFromFullPath = Mid(path, i + 1, Len(path) - i + 1)
         End If
     End Function
