@@ -81,6 +81,7 @@ Public Class ActionPlanTests
                                                      admin.Close()
                                                  End Sub}},
                 AddressOf frmAdminEmailSettings.OpenForm)
+            ' a message's OK is clicked; the CalendarCombo's licence notice (a plain window without OK) is left as it is
             ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
                 {GetType(EmailDocProcess), Sub(f)
                                                listed.AddRange(CType(EventHandlerTests.Member(f, "EmailDocList"), DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Event") & " " & r("Contact"))))
@@ -94,7 +95,7 @@ Public Class ActionPlanTests
                                                EventHandlerTests.Click(f, "cmdPreview")
                                                f.Close()
                                            End Sub},
-                {GetType(Form), Sub(input) FolderJobsTests.ClickButton(input, "OK")}},
+                {GetType(Form), Sub(input) If input.Text <> GetType(Janus.Windows.CalendarCombo.CalendarCombo).Assembly.GetName().Name Then FolderJobsTests.ClickButton(input, "OK")}},
                 Sub() CommandTests.MenuItem("&Tools", "Email and Document Processing").PerformClick())
             server.Join(10000)
         Finally
