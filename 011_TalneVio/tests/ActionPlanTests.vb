@@ -64,51 +64,30 @@ Public Class ActionPlanTests
         contact.Close()
 
         ' processed with the admin window's e-mail settings pointing at an SMTP listener
-        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        listener.Start()
-        Dim received As New Text.StringBuilder
-        Dim server As Threading.Thread = EllaVik.Tests.SendEmailTests.Serve(listener, received)
-        Dim settings As ZallaLix.clsAdmin.clsEmailSettings = ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings
-        Dim external As ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions = settings.ExternalEmails, host As String = settings.EmailServerHostName, port As Long = settings.ServerPortNumber
         Dim listed As New List(Of String), mailWindows As Integer = -1
-        Try
-            ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
-                {GetType(frmAdminEmailSettings), Sub(admin)
-                                                     EventHandlerTests.Member(admin, "optExtCompanyServer").Checked = True
-                                                     EventHandlerTests.Member(admin, "txtEmailServerHostName").Text = "127.0.0.1"
-                                                     EventHandlerTests.Member(admin, "txtEmailPort").Text = CStr(CType(listener.LocalEndpoint, Net.IPEndPoint).Port)
-                                                     EventHandlerTests.Click(admin, "cmdSave")
-                                                     admin.Close()
-                                                 End Sub}},
-                AddressOf frmAdminEmailSettings.OpenForm)
-            ' a message's OK is clicked; the CalendarCombo's licence notice (a plain window without OK) is left as it is
-            ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
-                {GetType(EmailDocProcess), Sub(f)
-                                               listed.AddRange(CType(EventHandlerTests.Member(f, "EmailDocList"), DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Event") & " " & r("Contact"))))
-                                               Dim kind As Object = EventHandlerTests.Member(f, "cmbType")
-                                               kind.Text = "Emails"
-                                               EventHandlerTests.Click(f, "cmdCheckAll")
-                                               EventHandlerTests.Click(f, "cmdSend")
-                                               mailWindows = Application.OpenForms.OfType(Of frmEmailOptions)().Count()
-                                               kind.Text = "Documents"
-                                               EventHandlerTests.Click(f, "cmdCheckAll")
-                                               EventHandlerTests.Click(f, "cmdPreview")
-                                               f.Close()
-                                           End Sub},
-                {GetType(Form), Sub(input) If input.Text <> GetType(Janus.Windows.CalendarCombo.CalendarCombo).Assembly.GetName().Name Then FolderJobsTests.ClickButton(input, "OK")}},
-                Sub() CommandTests.MenuItem("&Tools", "Email and Document Processing").PerformClick())
-            server.Join(10000)
-        Finally
-            listener.Stop()
-            settings.ExternalEmails = external
-            settings.EmailServerHostName = host
-            settings.ServerPortNumber = port
-            settings.SaveSettingsToDb()
-        End Try
+        Dim received As String = ContactsFolderTests.MailedThroughAdminSettings(
+            Sub()
+                ' a message's OK is clicked; the CalendarCombo's licence notice (a plain window without OK) is left as it is
+                ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
+                    {GetType(EmailDocProcess), Sub(f)
+                                                   listed.AddRange(CType(EventHandlerTests.Member(f, "EmailDocList"), DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Event") & " " & r("Contact"))))
+                                                   Dim kind As Object = EventHandlerTests.Member(f, "cmbType")
+                                                   kind.Text = "Emails"
+                                                   EventHandlerTests.Click(f, "cmdCheckAll")
+                                                   EventHandlerTests.Click(f, "cmdSend")
+                                                   mailWindows = Application.OpenForms.OfType(Of frmEmailOptions)().Count()
+                                                   kind.Text = "Documents"
+                                                   EventHandlerTests.Click(f, "cmdCheckAll")
+                                                   EventHandlerTests.Click(f, "cmdPreview")
+                                                   f.Close()
+                                               End Sub},
+                    {GetType(Form), Sub(input) If input.Text <> GetType(Janus.Windows.CalendarCombo.CalendarCombo).Assembly.GetName().Name Then FolderJobsTests.ClickButton(input, "OK")}},
+                    Sub() CommandTests.MenuItem("&Tools", "Email and Document Processing").PerformClick())
+            End Sub)
         Assert.Equal({"Send Email Plan" & userID & ", Ada", "Create Document Plan" & userID & ", Ada"}, listed)
-        Assert.Contains("RCPT TO:<ada@example.test>", received.ToString())
-        Assert.Contains("Subject: Welcome aboard " & userID, received.ToString())
-        Assert.Contains("Glad to work with you", received.ToString())
+        Assert.Contains("RCPT TO:<ada@example.test>", received)
+        Assert.Contains("Subject: Welcome aboard " & userID, received)
+        Assert.Contains("Glad to work with you", received)
         ' the e-mail sent, its window is not left open
         Assert.Equal(0, mailWindows)
         Assert.Equal("Dear Ada,", IO.File.ReadAllText(IO.Path.Combine(FenriLio.PublicVariables.locations.Documents, "Letters", "Letter" & userID & uc & ".doc")))

@@ -433,13 +433,9 @@ Public Class ContactsFolderTests
         f.Close()
     End Sub
 
-    ' With the admin window's e-mail settings pointing at an SMTP listener on 127.0.0.1, an e-mail
-    ' written in the contact window's e-mail window reaches it, to the contact's address.
-    <Fact>
-    Public Sub AnEmailFromTheContactWindowReachesTheConfiguredServer()
-        Dim userID As String = WindowsOpenTests.LogIn()
-        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Eve", .LastName = "Mail" & userID, .FileAs = "Mail" & userID & ", Eve", .EMail1 = "eve@example.test", .WhoEntered = userID})
-        Dim main As MainForm = ContactsFolder()
+    ' Runs what sends mail with the admin window's e-mail settings pointing at an SMTP listener on 127.0.0.1 (put back
+    ' afterwards) and gives what the listener received.
+    Friend Shared Function MailedThroughAdminSettings(ByVal send As Action) As String
         Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         listener.Start()
         Dim received As New Text.StringBuilder
@@ -456,15 +452,8 @@ Public Class ContactsFolderTests
                                                      admin.Close()
                                                  End Sub}},
                 AddressOf frmAdminEmailSettings.OpenForm)
-            Dim f As ContactForm = OpenFromTheList(main, uc)
-            EventHandlerTests.Click(EventHandlerTests.Member(f, "ContactControl"), "btnLabelEMail")
-            Dim email As frmEmailOptions = Application.OpenForms.OfType(Of frmEmailOptions)().Single()
-            Assert.Contains("eve@example.test", EventHandlerTests.Member(email, "txtEmailAddressTo").Text)
-            EventHandlerTests.Member(email, "txtSubject").Text = "Hello " & userID
-            EventHandlerTests.Member(email, "txtMessage").Text = "About the house"
-            EventHandlerTests.Click(email, "cmdSend")
+            send()
             server.Join(10000)
-            f.Close()
         Finally
             listener.Stop()
             settings.ExternalEmails = external
@@ -472,9 +461,31 @@ Public Class ContactsFolderTests
             settings.ServerPortNumber = port
             settings.SaveSettingsToDb()
         End Try
-        Assert.Contains("RCPT TO:<eve@example.test>", received.ToString())
-        Assert.Contains("Subject: Hello " & userID, received.ToString())
-        Assert.Contains("About the house", received.ToString())
+        Return received.ToString()
+    End Function
+
+    ' With the admin window's e-mail settings pointing at an SMTP listener on 127.0.0.1, an e-mail
+    ' written in the contact window's e-mail window reaches it, to the contact's address.
+    <Fact>
+    Public Sub AnEmailFromTheContactWindowReachesTheConfiguredServer()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim uc As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Eve", .LastName = "Mail" & userID, .FileAs = "Mail" & userID & ", Eve", .EMail1 = "eve@example.test", .WhoEntered = userID})
+        Dim main As MainForm = ContactsFolder()
+        Dim f As ContactForm = Nothing
+        Dim received As String = MailedThroughAdminSettings(
+            Sub()
+                f = OpenFromTheList(main, uc)
+                EventHandlerTests.Click(EventHandlerTests.Member(f, "ContactControl"), "btnLabelEMail")
+                Dim email As frmEmailOptions = Application.OpenForms.OfType(Of frmEmailOptions)().Single()
+                Assert.Contains("eve@example.test", EventHandlerTests.Member(email, "txtEmailAddressTo").Text)
+                EventHandlerTests.Member(email, "txtSubject").Text = "Hello " & userID
+                EventHandlerTests.Member(email, "txtMessage").Text = "About the house"
+                EventHandlerTests.Click(email, "cmdSend")
+            End Sub)
+        f.Close()
+        Assert.Contains("RCPT TO:<eve@example.test>", received)
+        Assert.Contains("Subject: Hello " & userID, received)
+        Assert.Contains("About the house", received)
     End Sub
 
 End Class
