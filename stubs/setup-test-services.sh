@@ -3,27 +3,25 @@
 # SQL Server stand-in (stubs/SqlServer) on a free port of 127.0.0.1 (port 0: it picks one and prints it) with a
 # fresh data folder; the tests read the port from SQLSTUB_PORT.
 sqlstub_exe=stubs/SqlServer/bin/Debug/net48/SqlServer.exe
-if [ -f "$sqlstub_exe" ]; then
-  SQLSTUB_DATA=$(mktemp -d /tmp/sqlstub.XXXXXX)
-  mono "$sqlstub_exe" 0 "$SQLSTUB_DATA" >"$SQLSTUB_DATA/server.log" 2>&1 & pids+=($!)
-  SQLSTUB_PORT=
+# start_sqlstub PORTVAR DATAVAR: starts one stand-in in a fresh folder and sets the two variables to its port and folder.
+start_sqlstub() {
+  local data port=
+  data=$(mktemp -d /tmp/sqlstub.XXXXXX)
+  mono "$sqlstub_exe" 0 "$data" >"$data/server.log" 2>&1 & pids+=($!)
   for _ in $(seq 1 200); do
-    SQLSTUB_PORT=$(sed -n 's/.*listening on 127\.0\.0\.1:\([0-9]*\).*/\1/p' "$SQLSTUB_DATA/server.log")
-    [ -n "$SQLSTUB_PORT" ] && break
+    port=$(sed -n 's/.*listening on 127\.0\.0\.1:\([0-9]*\).*/\1/p' "$data/server.log")
+    [ -n "$port" ] && break
     sleep 0.1
   done
+  printf -v "$1" '%s' "$port"; printf -v "$2" '%s' "$data"
+}
+if [ -f "$sqlstub_exe" ]; then
+  start_sqlstub SQLSTUB_PORT SQLSTUB_DATA
   export SQLSTUB_PORT SQLSTUB_DATA
 
   # A second stand-in, another computer's data server (the network database an export goes to), on its own free
   # port and folder; the tests read its port from SQLSTUB2_PORT and install into it what they need.
-  SQLSTUB2_DATA=$(mktemp -d /tmp/sqlstub.XXXXXX)
-  mono "$sqlstub_exe" 0 "$SQLSTUB2_DATA" >"$SQLSTUB2_DATA/server.log" 2>&1 & pids+=($!)
-  SQLSTUB2_PORT=
-  for _ in $(seq 1 200); do
-    SQLSTUB2_PORT=$(sed -n 's/.*listening on 127\.0\.0\.1:\([0-9]*\).*/\1/p' "$SQLSTUB2_DATA/server.log")
-    [ -n "$SQLSTUB2_PORT" ] && break
-    sleep 0.1
-  done
+  start_sqlstub SQLSTUB2_PORT SQLSTUB2_DATA
   export SQLSTUB2_PORT
 
   # Database install (the installer, 010) goes here, against Data Source=127.0.0.1,$SQLSTUB_PORT.
