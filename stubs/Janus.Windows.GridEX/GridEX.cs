@@ -325,12 +325,13 @@ namespace Janus.Windows.GridEX
             var wanted = rootTable.Columns.Where(c => c.Visible).OrderBy(c => c.Position).ThenBy(c => c.Index).ToList();
             // Under the EditingCell of an edit beginning (its handler sets the column's edit type and fills its value list),
             // columns that keep their kind are refreshed in place, so that the edit goes on.
-            if (beginning && wanted.Count == view.Columns.Count && wanted.Select((c, i) => view.Columns[i].Tag == c && view.Columns[i].GetType() == NewColumn(c).GetType()).All(x => x))
+            var made = beginning && wanted.Count == view.Columns.Count ? wanted.Select(NewColumn).ToList() : null;
+            if (made != null && made.Select((dc, i) => view.Columns[i].Tag == wanted[i] && view.Columns[i].GetType() == dc.GetType()).All(x => x))
             {
                 for (int i = 0; i < wanted.Count; i++)
                 {
                     view.Columns[i].ReadOnly = wanted[i].EditType == EditType.NoEdit;
-                    if (view.Columns[i] is DataGridViewComboBoxColumn cb) { cb.Items.Clear(); cb.Items.AddRange(((DataGridViewComboBoxColumn)NewColumn(wanted[i])).Items.Cast<object>().ToArray()); }
+                    if (view.Columns[i] is DataGridViewComboBoxColumn cb) { cb.Items.Clear(); cb.Items.AddRange(((DataGridViewComboBoxColumn)made[i]).Items.Cast<object>().ToArray()); }
                 }
                 return;
             }
