@@ -114,12 +114,12 @@ Public Class frmLeadResponse
 
         LeadInfo.LeadResponseStatusUC_FK = TalneVio.[Global].Functions.ComboBox.GetComboSelectionValue(Me.cmbStatus)
         LeadInfo.LeadNote = Me.txtNote.Text
-        ' Follow-ups are set to WaitingResponse; returns are marked Saved.
+        ' Follow-ups stay assigned; returns are marked returned, for the Assign Leads window's Returned Cards.
         If FormType = "Followup" Then
             LeadInfo.LeadFollowUpDate = Me.dtDate.Text
             LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eAssigned
         Else
-            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned
+            LeadInfo.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eReturned
         End If
 
         'Save Call Back information in Activity Table

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The Tools menu's duplicate contacts and leads windows as the main window opens them (issue 49): the
-''' duplicate scan, the lead assignment's Get Count and Assign, My Leads' response.
+''' duplicate scan, the lead assignment's Get Count and Assign, My Leads' response (issue 57).
 ''' </summary>
 Public Class ToolsLeadsTests
     Implements IDisposable
@@ -64,12 +64,25 @@ Public Class ToolsLeadsTests
         Dim batch As Integer
         Dim leads As List(Of Integer) = NewLeads(userID, batch)
         ContactsFolderTests.ContactsFolder()
+        Dim messages As List(Of String) = AssignLeads(userID, batch, "optNeverAssign")
+        Assert.Equal({"There are 2 leads in the system that meet your criteria.", "Leads have been assigned.  Would you like to view the log?"}, messages)
+        For Each uc As Integer In leads
+            Dim lead As ZallaLix.clsLead = (New SRBusinessLogic.SRBLLeads).GetLead(uc)
+            Assert.Equal(userID, lead.LeadUserID_FK)
+        Next
+    End Sub
+
+    ' Tools > Assign Leads on a batch: Get Count with each mode named, then Assign to the user. Its messages.
+    Private Shared Function AssignLeads(ByVal userID As String, ByVal batch As Integer, ByVal ParamArray modes() As String) As List(Of String)
         Dim messages As New List(Of String)
         RunTool({"&Tools", "Assign Leads"}, New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(LeadAssignmentForm), Sub(f)
                                               Dim bar As ToolStripItemCollection = CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items
                                               TalneVio.Global.Functions.ComboBox.SetComboSelectionValue(EventHandlerTests.Member(f, "cmbBatchName"), CStr(batch))
-                                              CommandTests.Item(bar, "Get Count").PerformClick()
+                                              For Each mode As String In modes
+                                                  CType(EventHandlerTests.Member(f, mode), RadioButton).Checked = True
+                                                  CommandTests.Item(bar, "Get Count").PerformClick()
+                                              Next
                                               EventHandlerTests.Click(f, "cmdUsers")
                                               EventHandlerTests.Member(f, "txtUserLimit").Text = "5"
                                               CommandTests.Item(bar, "Assign").PerformClick()
@@ -81,19 +94,17 @@ Public Class ToolsLeadsTests
                                      EventHandlerTests.Click(f, "cmdAdd")
                                      EventHandlerTests.Click(f, "cmdOK")
                                  End Sub}}, messages)
-        Assert.Equal({"There are 2 leads in the system that meet your criteria.", "Leads have been assigned.  Would you like to view the log?"}, messages)
-        For Each uc As Integer In leads
-            Dim lead As ZallaLix.clsLead = (New SRBusinessLogic.SRBLLeads).GetLead(uc)
-            Assert.Equal(userID, lead.LeadUserID_FK)
-        Next
-    End Sub
+        Return messages
+    End Function
 
     ' Tools > My Leads: a lead of the user's is listed; its Return offers the return statuses, and the one
-    ' chosen is saved with the lead, which goes back unassigned.
+    ' chosen is saved with the lead, which Assign Leads then counts under Returned Cards, not Never Assigned,
+    ' and assigns again.
     <Fact>
     Public Sub MyLeadsReturnSavesTheResponse()
         Dim userID As String = WindowsOpenTests.LogIn()
-        Dim uc As Integer = NewLeads(userID, 0)(0)
+        Dim batch As Integer
+        Dim uc As Integer = NewLeads(userID, batch)(0)
         Call (New SRBusinessLogic.SRBLLeads).AssignLeads(New ZallaLix.clsLead With {.LeadUC = uc, .LeadUserID_FK = userID, .LeadAssignmentStatusUC = 1})
         ContactsFolderTests.ContactsFolder()
         Dim offered As New List(Of String)
@@ -111,7 +122,9 @@ Public Class ToolsLeadsTests
                                        End Sub}})
         Assert.Equal({"Return"}, offered)
         Assert.Equal("Return", (New SRBusinessLogic.SRBLLeads).GetLead(uc).LeadResponseStatus)
-        Assert.Equal(2, CInt(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT LeadAssignmentStatusUC_FK FROM tblLeads WHERE LeadUC = " & uc)))
+        Assert.Equal({"There are 1 leads in the system that meet your criteria.", "There are 1 leads in the system that meet your criteria.", "Leads have been assigned.  Would you like to view the log?"},
+                     AssignLeads(userID, batch, "optNeverAssign", "optReturn"))
+        Assert.Equal(1, CInt(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT LeadAssignmentStatusUC_FK FROM tblLeads WHERE LeadUC = " & uc)))
     End Sub
 
 End Class
