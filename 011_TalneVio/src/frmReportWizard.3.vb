@@ -510,15 +510,15 @@ Partial Public Class frmReportWizard
     Dim sb As String = ""
 
     If myReportCriteria.brokerageSelected Then
-      sb = "'" & FenriLio.Enums.eDealTypes.eBrokerageDeal & "'"
+      sb = "'BrokerageDeal'"
     End If
 
     If myReportCriteria.financingSelected Then
-      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & FenriLio.Enums.eDealTypes.eFinancingDeal & "'", "'" & FenriLio.Enums.eDealTypes.eFinancingDeal & "'"))
+      sb = CStr(IIf(Len(sb) > 0, sb & ", 'FinancingDeal'", "'FinancingDeal'"))
     End If
 
     If myReportCriteria.leasingSelected Then
-      sb = CStr(IIf(Len(sb) > 0, sb & ", '" & FenriLio.Enums.eDealTypes.eLeasingDeal & "'", "'" & FenriLio.Enums.eDealTypes.eLeasingDeal & "'"))
+      sb = CStr(IIf(Len(sb) > 0, sb & ", 'LeasingDeal'", "'LeasingDeal'"))
     End If
 
     ' either No Property will be selected here or Deal(Brokerage, Financing or Leasing)
@@ -527,7 +527,7 @@ Partial Public Class frmReportWizard
     ' Other wise when No Deal has selected along with some Deal the combination of both will be shown
 
     If sb = "" Then
-      sb = "'" & FenriLio.Enums.eDealTypes.eLeasingDeal & "', " & "'" & FenriLio.Enums.eDealTypes.eFinancingDeal & "', " & "'" & FenriLio.Enums.eDealTypes.eBrokerageDeal & "'"
+      sb = "'LeasingDeal', 'FinancingDeal', 'BrokerageDeal'"
     End If
 
     Dim i As Integer

@@ -239,20 +239,26 @@ Public Class CommandTests
     End Sub
 
     ' Tools, Reports, Properties: the wizard walks the saved criteria, the kind of property list (whose property types
-    ' the types step offers), format, types, statuses, city and state, salespeople and main contact, and with one of two
-    ' properties' states unchecked the report shows only the other property.
+    ' the types step offers), format, types, statuses, city and state, salespeople and main contact; with the brokerage
+    ' status Open ticked and one of three properties' states unchecked the report shows only the property of the open
+    ' deal in a state left checked (not the one of the closed deal, nor the one of the unchecked state).
     <Fact>
     Public Sub ThePropertiesReportWalksItsCriteria()
         Dim user As String = LogInWithRights(True)
-        Dim names() As String = {"East plaza " & user, "West plaza " & user}
-        For Each n As Integer In {0, 1}
+        Dim statuses As DataTable = TalneVio.Global.Functions.Data.GetDataTable("SELECT StatusUC, StatusDescription FROM tblStatus WHERE StatusType = 'BrokerageDeal'", False)
+        Dim names() As String = {"East plaza " & user, "West plaza " & user, "North plaza " & user}
+        For Each n As Integer In {0, 1, 2}
             TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblState (State, StateCode) VALUES ('State " & n & "', '" & user & n & "')")
-            Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(New ZallaLix.clsProperty With {.PropertyClassificationUC_FK = "9", .PropertyFileAsName = names(n), .PropertyState = user & n}))
+            Dim plaza As New ZallaLix.clsProperty With {.PropertyClassificationUC_FK = "9", .PropertyFileAsName = names(n), .PropertyState = user & n}
+            Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(plaza))
+            Call (New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = names(n), .DealType_FK = "2", .DealBrokeragePropertyUC_FK = plaza.PropertyUC,
+                .DealBrokerageStatusUC_FK = CStr(statuses.Select("StatusDescription = '" & If(n = 2, "Closed", "Open") & "'")(0)("StatusUC")), .DealBrokerageWhoEnteredUserLogin_FK = user})
         Next
         Dim steps As New List(Of Integer), shown As New List(Of String), types As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(frmReportWizard), Sub(f) steps = Walk(f, New Dictionary(Of Integer, Action) From {
                 {3, Sub() types.AddRange(CType(EventHandlerTests.Member(f, "grdTypes"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Type").Text))},
+                {4, Sub() CType(EventHandlerTests.Member(f, "grdStatus"), Janus.Windows.GridEX.GridEX).GetRows().Single(Function(r) r.Cells("Type").Text = "Brokerage" AndAlso r.Cells("Status").Text = "Open").Cells("Include?").Value = True},
                 {5, Sub() AllBut(f, "grdStates", "cmdCheckAllSates", "Statecode", user & "1")}})},
             {GetType(frmReportViewer), Sub(f) ReadReport(f, shown)}}
         Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
@@ -262,7 +268,7 @@ Public Class CommandTests
         Assert.Contains("Office Building", types)
         Assert.DoesNotContain("1-Family House", types)
         Assert.Contains(shown, Function(row) row.Contains(names(0)))
-        Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)))
+        Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)) OrElse row.Contains(names(2)))
     End Sub
 
     ' Tools, Reports, Transactions: the wizard walks the saved criteria, the kind of property, format and transaction
