@@ -21,41 +21,49 @@ Public Class frmAdminActionTypes
     End Sub
 
     ''' <summary>
-    ''' Picking any option opens that plan and closes this dialog at once, with no confirm step. The
+    ''' Picking any option opens that plan and closes this dialog once the click is done, with no confirm step. The
     ''' other three options work the same way with their own deal type.
     ''' </summary>
     Private Sub optBrokerage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBrokerage.CheckedChanged
 
 
+        BeginInvoke(New MethodInvoker(Sub()
         ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eBrokerageDeal, teamucs)
         Me.Close()
         Me.Dispose()
+                                      End Sub))
 
     End Sub
 
     Private Sub optContacts_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optContacts.CheckedChanged
 
 
+        BeginInvoke(New MethodInvoker(Sub()
         ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eAllDeals, teamucs)
         Me.Close()
         Me.Dispose()
+                                      End Sub))
 
     End Sub
     Private Sub optFinancing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optFinancing.CheckedChanged
 
 
+        BeginInvoke(New MethodInvoker(Sub()
         ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eFinancingDeal, teamucs)
         Me.Close()
         Me.Dispose()
+                                      End Sub))
 
     End Sub
 
     Private Sub optLeasing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLeasing.CheckedChanged
 
 
+        BeginInvoke(New MethodInvoker(Sub()
         ActionPlan.OpenForm(FenriLio.Enums.eDealTypes.eLeasingDeal, teamucs)
         Me.Close()
         Me.Dispose()
+                                      End Sub))
 
     End Sub
 

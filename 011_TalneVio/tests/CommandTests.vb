@@ -353,15 +353,25 @@ Public Class CommandTests
         Assert.Equal(Not licencesTaken, security.CheckIfActive(newUser))
     End Sub
 
-    ' Tools, Action Plan Templates, Contacts: New, a plan's name and two steps typed into its list (each cell left with
-    ' Tab), Save: the plan is listed and, read back from the database, shows its two steps with their offsets.
+    ' Tools, Action Plan Templates, Contacts clicked with the mouse: New, a plan's name and two steps typed into its list
+    ' (each cell left with Tab), Save: the plan is listed and, read back from the database, shows its two steps with their
+    ' offsets; its window is closed with no error.
     <Fact>
     Public Sub ToolsActionPlanTemplatesSavesANewPlanWithItsSteps()
         LogInWithRights(True)
         Dim name As String = "Buyer follow-up " & New Random().Next(100000, 999999)
         Dim seen As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
-            {GetType(frmAdminActionTypes), Sub(f) EventHandlerTests.Member(f, "optContacts").Checked = True},
+            {GetType(frmAdminActionTypes), Sub(f)
+                                               ' the left button pressed and let go over the option, queued as the screen sends them
+                                               Dim opt As Control = EventHandlerTests.Member(f, "optContacts")
+                                               Dim msgKind As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+                                               Dim post As Reflection.MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage",
+                                                   Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), msgKind, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+                                               For Each msg As Integer In {&H201, &H202}
+                                                   post.Invoke(Nothing, {opt.Handle, [Enum].ToObject(msgKind, msg), New IntPtr(&H202 - msg), New IntPtr(&H80008)})
+                                               Next
+                                           End Sub},
             {GetType(ActionPlan), Sub(f)
                                       Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexActionPlans")
                                       Try
