@@ -39,6 +39,8 @@ namespace Janus.Windows.Common
 			item.Margin = Padding.Empty;
 			item.Padding = Padding.Empty;
 			item.Size = bounds.Size;
+			// It fills the window from its corner, whatever place its form's designer gave it.
+			control.Location = Point.Empty;
 			Items.Add(item);
 			Size = bounds.Size;
 			focused = null;
@@ -57,6 +59,13 @@ namespace Janus.Windows.Common
 				return base.ProcessCmdKey(ref msg, keyData);
 			msg.HWnd = focused.Handle;
 			return focused.PreProcessMessage(ref msg);
+		}
+
+		/// <summary>Closed, it lets go of the keys as Escape does: under Mono a shown drop-down holds them until dismissed, which Close is not.</summary>
+		protected override void OnClosed(ToolStripDropDownClosedEventArgs e)
+		{
+			base.OnClosed(e);
+			ProcessDialogKey(Keys.Escape);
 		}
 	}
 }

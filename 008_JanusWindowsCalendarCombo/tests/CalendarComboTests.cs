@@ -60,6 +60,41 @@ namespace Janus.Windows.CalendarCombo.Tests
             Assert.Equal(new DateTime(2026, 3, 20, 14, 30, 5), combo.Value);
         }
 
+        // The drop-down that Mono's message loop hands every key to (none: the focused control gets them).
+        static object KeyHolder()
+        {
+            return typeof(Application).GetProperty("KeyboardCapture", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null, null);
+        }
+
+        [Fact]
+        public void ADesignerPlacedCalendarShowsWholeAndAfterADayIsPickedTheKeysGoBackToTheForm()
+        {
+            combo.Value = new DateTime(2026, 3, 15);
+            Calendar calendar = combo.DropDownCalendar;
+            // Placed as the lease offer's designer places it; the popup shows it whole, both arrows too.
+            calendar.Location = new Point(15, 35);
+            combo.DroppedDown = true;
+            Application.DoEvents();
+            Assert.Equal(calendar.Parent.ClientRectangle, calendar.Bounds);
+            Assert.NotNull(KeyHolder());
+            Mouse(calendar, "OnMouseDown", calendar.Width - 8, 8);
+            Mouse(calendar, "OnMouseUp", calendar.Width - 8, 8);
+            Point day = FindDay(calendar, new DateTime(2026, 4, 20));
+            Mouse(calendar, "OnMouseDown", day.X, day.Y);
+            Mouse(calendar, "OnMouseUp", day.X, day.Y);
+            Assert.Equal(new DateTime(2026, 4, 20), combo.Value);
+            Assert.Null(KeyHolder());
+
+            // Escape, which reaches the drop-down first, closes it and gives the keys back.
+            combo.DroppedDown = true;
+            Application.DoEvents();
+            Message escape = Message.Create(calendar.Parent.Handle, 0x100, (IntPtr)Keys.Escape, IntPtr.Zero);
+            calendar.Parent.PreProcessMessage(ref escape);
+            Application.DoEvents();
+            Assert.False(combo.DroppedDown);
+            Assert.Null(KeyHolder());
+        }
+
         [Fact]
         public void TypedTextIsParsedAndABadTextLeavesNoDate()
         {
