@@ -38,7 +38,8 @@ namespace Janus.Windows.EditControls
 
         // A text set in code that no item holds is kept and shown while no item is selected, as the Janus
         // combo keeps it, also in a drop-down list (where the Windows Forms combo drops it); a drop-down
-        // list draws its items and that text itself.
+        // list draws its items and that text itself. An empty text empties it (Mono's drop-down list kept the text of
+        // the item it last showed).
         private string keptText;
 
         public override string Text
@@ -48,7 +49,7 @@ namespace Janus.Windows.EditControls
             {
                 string before = Text, baseBefore = base.Text;
                 base.Text = value;
-                keptText = DropDownStyle == ComboBoxStyle.DropDownList && SelectedIndex < 0 && !string.IsNullOrEmpty(value) ? value : null;
+                keptText = DropDownStyle == ComboBoxStyle.DropDownList && SelectedIndex < 0 ? value ?? "" : null;
                 Invalidate();
                 if (base.Text == baseBefore && Text != before) OnTextChanged(EventArgs.Empty);
             }
@@ -141,6 +142,15 @@ namespace Janus.Windows.EditControls
         {
             binding = true;
             try { base.OnBindingContextChanged(e); } finally { binding = false; }
+        }
+
+        // A list given before the combo had a parent is bound once it has one, as the Windows Forms combo binds when its
+        // parent gives it a binding context (Mono's waited for its handle, so a combo made in code and added later, on a
+        // tab not yet shown, listed nothing).
+        protected override void OnParentChanged(EventArgs e)
+        {
+            base.OnParentChanged(e);
+            if (Parent != null && DataSource != null && base.Items.Count == 0) OnBindingContextChanged(EventArgs.Empty);
         }
 
         protected override void OnSelectedIndexChanged(EventArgs e)
