@@ -151,8 +151,10 @@ Public Class ContactsFolderTests
     End Sub
 
     ' Admin Options' Custom Fields: a field of each data type the field window offers is added for contacts (a
-    ' lookup field on a list) and one for properties; each shows in the contact and the property window, and what
-    ' is typed there is there again when the window is opened again.
+    ' lookup field on a list of two values) and an Integer one for properties; each shows in the contact and the
+    ' property window edited as its type calls for (choices, a number or date box that takes no letter, a list, one
+    ' that also takes a typed value), and what is entered there is kept as the type says and there again when the
+    ' window is opened again.
     <Fact>
     Public Sub CustomFieldsAreSetUpShownAndKeepTheirValues()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -161,6 +163,16 @@ Public Class ContactsFolderTests
         Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
         Dim list As New ZallaLix.clsCustomAttributeFieldLookupList With {.CustomAttributeFieldLookupListName = "List " & userID}
         Call (New SRBusinessLogic.SRBLCustomAttributeFieldLookupList).SaveCustomAttributeFieldLookupList(list)
+        For Each value As String In {"Referral", "Open House"}
+            Dim D As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+            Dim uc As Long = D.GetNextUniqueCode("tblCustomAttributeFieldLookupListData", "CustomAttributeFieldLookupListDataUC")
+            D.SQL = "INSERT INTO tblCustomAttributeFieldLookupListData (CustomAttributeFieldLookupListDataUC, CustomAttributeFieldLookupListUC_FK, CustomAttributeFieldLookupListDataName, CustomAttributeFieldLookupListDataOrder) VALUES (@UC, @List, @Name, @UC)"
+            D.InitializeCommand()
+            D.AddParameter("@UC", SqlDbType.Int, 4, uc)
+            D.AddParameter("@List", SqlDbType.Int, 4, CInt(list.CustomAttributeFieldLookupListUC))
+            D.AddParameter("@Name", SqlDbType.VarChar, 255, value)
+            D.GetDataTable()
+        Next
         Dim main As MainForm = ContactsFolder()
         Dim types As New List(Of String), made As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
@@ -181,7 +193,7 @@ Public Class ContactsFolderTests
                                                 Dim offered As DataTable = EventHandlerTests.Member(f, "cmbDataType").DataSource
                                                 If types.Count = 0 Then types.AddRange(offered.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Value") & "")).Where(Function(v) v <> ""))
                                                 EventHandlerTests.Member(f, "txtFieldName").Text = "F" & made.Count & " " & userID
-                                                EventHandlerTests.Member(f, "cmbDataType").SetComboSelectionValue(types(made.Count Mod types.Count))
+                                                EventHandlerTests.Member(f, "cmbDataType").SetComboSelectionValue(If(made.Count < types.Count, types(made.Count), CStr(FenriLio.Enums.eCustomFieldDataTypes.eInteger)))
                                                 If EventHandlerTests.Member(f, "gbLookupList").Visible Then EventHandlerTests.Member(f, "cmbLookupList").SetComboSelectionValue(list.CustomAttributeFieldLookupListUC)
                                                 made.Add("F" & made.Count & " " & userID)
                                                 EventHandlerTests.Click(f, "cmdSave")
@@ -189,31 +201,63 @@ Public Class ContactsFolderTests
         Answering(DialogResult.OK, New List(Of String), Sub() Driving(drive, Sub() CommandTests.MenuItem("&Tools", "Admin Options...").PerformClick()))
         Assert.Equal(11, made.Count)
 
-        ' a window's boxes of these fields by name: typed, saved, and shown again in the window opened again
-        Dim boxes = Function(f As Form)
-                        Dim c As Control.ControlCollection = CType(EventHandlerTests.Member(EventHandlerTests.Member(f, "fvCustomAttributes"), "pnlFields"), Control).Controls
-                        Return Enumerable.Range(0, c.Count \ 2).Where(Function(i) made.Contains(c(2 * i).Text)).ToDictionary(Function(i) c(2 * i).Text, Function(i) c(2 * i + 1))
-                    End Function
-        Dim values As New List(Of String)
+        ' a window's rows of these fields by name, each drawn for its type, and what a row shows
+        Dim rows = Function(f As Form) CType(EventHandlerTests.Member(EventHandlerTests.Member(f, "fvCustomAttributes"), "pnlFields"), Control).Controls.OfType(Of FieldValueSearchControl) _
+                                           .Where(Function(r) made.Contains(r.lblFieldName.Text)).ToDictionary(Function(r) r.lblFieldName.Text)
+        Dim shown = Function(r As FieldValueSearchControl) String.Join("/", r.Controls.OfType(Of Control).Where(Function(c) c.Name Like "field*" And c.Visible _
+                                                                                  And (Not TypeOf c Is RadioButton OrElse CType(c, RadioButton).Checked)).Select(Function(c) c.Text))
+        Dim entered As New Dictionary(Of FenriLio.Enums.eCustomFieldDataTypes, String) From {
+            {FenriLio.Enums.eCustomFieldDataTypes.eText, "Blue"}, {FenriLio.Enums.eCustomFieldDataTypes.eHyperlink, "127.0.0.1/listing"},
+            {FenriLio.Enums.eCustomFieldDataTypes.eBoolean, "False"}, {FenriLio.Enums.eCustomFieldDataTypes.eCurrency, "1250.50"},
+            {FenriLio.Enums.eCustomFieldDataTypes.eDecimal, "2.75"}, {FenriLio.Enums.eCustomFieldDataTypes.eInteger, "12"},
+            {FenriLio.Enums.eCustomFieldDataTypes.ePercent, "4.5"}, {FenriLio.Enums.eCustomFieldDataTypes.eDate, "1/15/2024"},
+            {FenriLio.Enums.eCustomFieldDataTypes.eLookupEditable, "Walk-in"}, {FenriLio.Enums.eCustomFieldDataTypes.eLookupUneditable, "Open House"}}
         Dim contact As ContactForm = OpenFromTheList(main, contactUC)
-        Assert.Equal(made.Take(10), boxes(contact).Keys)
-        For Each box As Control In boxes(contact).Values
-            values.Add("1" & values.Count)
-            box.Text = values.Last()
+        Assert.Equal(made.Take(10), rows(contact).Keys)
+        For Each row As FieldValueSearchControl In rows(contact).Values
+            Dim box As Control = row.Controls("field0")
+            Select Case row.fielddatatype
+                Case FenriLio.Enums.eCustomFieldDataTypes.eBoolean
+                    Assert.Equal({"Yes", "No", "N/A"}, row.Controls.OfType(Of SRCustomControls.SRRadioButton).Select(Function(c) c.Text))
+                    CType(row.Controls("field1"), RadioButton).Checked = True
+                Case FenriLio.Enums.eCustomFieldDataTypes.eDate
+                    CType(box, SRCustomControls.SRTextBoxDate).Value = #1/15/2024#
+                Case FenriLio.Enums.eCustomFieldDataTypes.eLookupEditable, FenriLio.Enums.eCustomFieldDataTypes.eLookupUneditable
+                    Dim combo As SRCustomControls.SRUIComboBox = CType(box, SRCustomControls.SRUIComboBox)
+                    Assert.Equal({"Referral", "Open House"}, Enumerable.Range(0, combo.Items.Count).Select(Function(i) combo.Items(i).Text))
+                    Assert.Equal(row.fielddatatype = FenriLio.Enums.eCustomFieldDataTypes.eLookupEditable, combo.ComboStyle = Janus.Windows.EditControls.ComboStyle.Combo)
+                    If combo.ComboStyle = Janus.Windows.EditControls.ComboStyle.Combo Then combo.Text = "Walk-in" Else combo.SelectedIndex = 1
+                Case FenriLio.Enums.eCustomFieldDataTypes.eText, FenriLio.Enums.eCustomFieldDataTypes.eHyperlink
+                    box.Text = entered(row.fielddatatype)
+                Case Else
+                    ' a number box refuses a letter typed into it
+                    Dim key As New KeyPressEventArgs("l"c)
+                    EventHandlerTests.Raise(box, "KeyPress", key)
+                    Assert.True(key.Handled, row.lblFieldName.Text)
+                    CType(box, Janus.Windows.GridEX.EditControls.NumericEditBox).Value = entered(row.fielddatatype)
+            End Select
         Next
+        Dim before As List(Of String) = rows(contact).Values.Select(shown).ToList()
         Assert.True(contact.SaveContactInfo())
         contact.Close()
-        Assert.Equal(values, boxes(OpenFromTheList(main, contactUC)).Values.Select(Function(b) b.Text))
+        Dim kept As ZallaLix.clsCustomAttributeCollection = (New SRBusinessLogic.SRBLAddressBook).GetContactInfo(contactUC).CustomAttributeCollection
+        Dim after As Dictionary(Of String, FieldValueSearchControl) = rows(OpenFromTheList(main, contactUC))
+        Assert.Equal(before, after.Values.Select(shown))
+        For Each row As FieldValueSearchControl In after.Values
+            Dim value As String = Enumerable.Range(0, kept.Count).Select(Function(i) kept(i)).Single(Function(a) Val(a.CustomAttributeFieldUC_FK) = Val(row.Tag)).CustomAttributeFieldValue
+            Assert.Equal(entered(row.fielddatatype), If(row.fielddatatype = FenriLio.Enums.eCustomFieldDataTypes.eDate, Format(CDate(value), "M/d/yyyy"), value))
+        Next
         Dim propertyWindow = Function() As PropertyForm
                                  PropertyForm.OpenForm(CLng(prop.PropertyUC))
                                  Return Application.OpenForms.OfType(Of PropertyForm)().Single()
                              End Function
         Dim window As PropertyForm = propertyWindow()
-        Assert.Equal({made(10)}, boxes(window).Keys)
-        boxes(window)(made(10)).Text = "Corner lot"
+        Assert.Equal({made(10)}, rows(window).Keys)
+        Assert.IsType(Of SRCustomControls.SRTextBoxNumber)(rows(window)(made(10)).Controls("field0"))
+        rows(window)(made(10)).Controls("field0").Text = "3"
         EventHandlerTests.Click(window, "cmdSave")
         window.Close()
-        Assert.Equal("Corner lot", boxes(propertyWindow())(made(10)).Text)
+        Assert.Equal("3", rows(propertyWindow())(made(10)).Controls("field0").Text)
     End Sub
 
     ' The contacts list's row of the contact made current and opened by Open.
