@@ -508,6 +508,34 @@ Public Class ContactsFolderTests
         Return received.ToString()
     End Function
 
+    ' The contact window's Contact Types chooser moves the last entry of its list across and back, then the last two
+    ' across, with no error; the entries chosen are saved with the contact.
+    <Fact>
+    Public Sub TheContactTypesChooserMovesTheLastEntryAcrossAndBack()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim uc As Integer = book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Tia", .LastName = "T" & userID, .FileAs = "T" & userID & ", Tia", .WhoEntered = userID})
+        Dim f As ContactForm = OpenFromTheList(ContactsFolder(), uc)
+        Dim chosen As New List(Of String)
+        Try
+            Driving(New Dictionary(Of Type, Action(Of Form)) From {
+                {GetType(frmChoose), Sub(choose)
+                                         Dim all As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(choose, "gexAll"), mine As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(choose, "gexChosen")
+                                         For Each move As String In {"cmdAdd", "cmdRemove", "cmdAdd", "cmdAdd"}
+                                             Dim from As Janus.Windows.GridEX.GridEX = If(move = "cmdAdd", all, mine)
+                                             from.Row = from.RowCount - 1
+                                             EventHandlerTests.Click(choose, move)
+                                         Next
+                                         chosen.AddRange(mine.GetRows().Select(Function(r) CStr(r.Cells("Value").Value)))
+                                         EventHandlerTests.Click(choose, "cmdOK")
+                                     End Sub}}, Sub() EventHandlerTests.Click(EventHandlerTests.Member(f, "ContactControl"), "btnLabelEntryTypes"))
+        Finally
+            f.SaveContactInfo()
+            f.Close()
+        End Try
+        Assert.Equal(chosen.OrderBy(Function(c) c), book.GetContactInfo(uc).EntryTypes.Split(","c).OrderBy(Function(c) c))
+    End Sub
+
     ' With the admin window's e-mail settings pointing at an SMTP listener on 127.0.0.1, an e-mail
     ' written in the contact window's e-mail window reaches it, to the contact's address.
     <Fact>

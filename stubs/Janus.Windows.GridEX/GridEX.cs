@@ -118,6 +118,9 @@ namespace Janus.Windows.GridEX
         {
             internal Func<bool> EnterAdds;
             protected override bool ProcessDialogKey(Keys keyData) => (keyData == Keys.Enter && EnterAdds()) || base.ProcessDialogKey(keyData);
+            // Bound to nothing (the grid gives it its rows), it does not bind again when its form first makes a binding context (the
+            // grid's first look at its list's position, maybe as the user clicks): that would drop its current cell.
+            protected override void OnBindingContextChanged(EventArgs e) { }
         }
 
         #region Events
@@ -192,8 +195,13 @@ namespace Janus.Windows.GridEX
             if (e.ListChangedType == ListChangedType.PropertyDescriptorAdded || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted
                 || e.ListChangedType == ListChangedType.PropertyDescriptorChanged)
                 props = ListBindingHelper.GetListItemProperties(list);
-            Refetch();
+            listChanges++;
+            try { Refetch(); } finally { listChanges--; }
         }
+
+        // Set while the bound list tells its listeners of a change: the CurrencyManager, told after the grid, still has the
+        // position of the list as it was, and is left to bring it into the changed list itself.
+        private int listChanges;
 
         internal PropertyDescriptor FindProperty(string name) => props?.Find(name, true);
 
@@ -473,7 +481,7 @@ namespace Janus.Windows.GridEX
         private void PushPosition()
         {
             var item = GetRow()?.DataRow;
-            if (item == null || list == null || FindForm() == null || !(BindingContext[dataSource, dataMember] is CurrencyManager cm)) return;
+            if (item == null || list == null || listChanges > 0 || FindForm() == null || !(BindingContext[dataSource, dataMember] is CurrencyManager cm)) return;
             var row = (item as DataRowView)?.Row;
             for (int i = 0; i < cm.Count; i++)
                 if (Equals(cm.List[i], item) || (row != null && (cm.List[i] as DataRowView)?.Row == row)) { cm.Position = i; return; }
