@@ -41,6 +41,40 @@ Public Class ToolsLeadsTests
         Assert.Equal({"Lee|Kim" & userID & "|False|False", "Lee|Kim" & userID & "|False|False"}, listed)
     End Sub
 
+    ' Main ticked on one Lee Kim and Duplicate on the other (each box clicked as the user clicks it), one click on
+    ' Process opens the merge with the duplicate listed once, and its Process keeps the main contact and marks the
+    ' duplicate deleted.
+    <Fact>
+    Public Sub OneProcessMergesTheDuplicateIntoTheMainContact()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim codes As New List(Of String)
+        For i As Integer = 1 To 2
+            codes.Add(CStr(book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Lee", .LastName = "Kim" & userID, .FileAs = "Kim" & userID & ", Lee", .WhoEntered = userID})))
+        Next
+        ContactsFolderTests.ContactsFolder()
+        Dim merged As New List(Of String)
+        RunTool({"&Tools", "Duplicate Contacts"}, New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(DuplicateContactList), Sub(f)
+                                                EventHandlerTests.Click(f, "cmdDuplicateScan")
+                                                Dim view As DataGridView = CType(EventHandlerTests.Member(f, "gxDupContacts"), Control).Controls.OfType(Of DataGridView)().Single()
+                                                Dim rows As List(Of Janus.Windows.GridEX.GridEXRow) = CType(EventHandlerTests.Member(f, "gxDupContacts"), Janus.Windows.GridEX.GridEX).GetRows().Where(Function(r) codes.Contains(CStr(r.Cells("Hidden_ABookUniqueCode").Value))).ToList()
+                                                For Each tick As Object() In {New Object() {rows(0), "Main"}, New Object() {rows(1), "Duplicate"}}
+                                                    view.CurrentCell = view(CStr(tick(1)), CType(tick(0), Janus.Windows.GridEX.GridEXRow).Position)
+                                                    GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.CurrentCell.ColumnIndex, view.CurrentCell.RowIndex)})
+                                                Next
+                                                CType(EventHandlerTests.Member(f, "cmdProcess"), Control).Focus()
+                                                EventHandlerTests.Click(f, "cmdProcess")
+                                                f.Close()
+                                            End Sub},
+            {GetType(DuplicateContact), Sub(f)
+                                            merged.AddRange(CType(EventHandlerTests.Member(f, "gxDupContacts"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) CStr(r.Cells("First Name").Value)))
+                                            EventHandlerTests.Click(f, "cmdProcess")
+                                        End Sub}})
+        Assert.Equal({"Lee"}, merged)
+        Assert.Equal({False, True}, codes.Select(Function(c) CBool(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ABookDeleted FROM tblAddressBook WHERE ABookUniqueCode = " & c))))
+    End Sub
+
     ' Two contacts of a new import batch put in as leads, as the Excel import puts them in (never assigned);
     ' the Basic demo offers no way to make one. Their lead codes.
     Private Shared Function NewLeads(ByVal userID As String, ByRef batch As Integer) As List(Of Integer)

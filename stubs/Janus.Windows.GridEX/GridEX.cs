@@ -57,7 +57,7 @@ namespace Janus.Windows.GridEX
                 box.AutoCompleteSource = AutoCompleteSource.CustomSource;
             };
             view.CellContentClick += View_CellContentClick;
-            view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit); };
+            view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) CommitCheckBox(); };
             view.CellFormatting += View_CellFormatting;
             view.RowPrePaint += (s, e) =>
             {
@@ -607,8 +607,16 @@ namespace Janus.Windows.GridEX
             if (col == null || e.RowIndex < 0 || rows[e.RowIndex].RowType == RowType.GroupHeader) return;
             if (current != e.RowIndex) Row = e.RowIndex;
             // a check box is written as it is clicked, as the Janus grid does (its toggle follows the dirty-state event)
-            if (view.IsCurrentCellInEditMode && view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit);
+            if (view.IsCurrentCellInEditMode && view.CurrentCell is DataGridViewCheckBoxCell) CommitCheckBox();
             if (view.Columns[e.ColumnIndex] is DataGridViewLinkColumn) LinkClicked?.Invoke(this, new ColumnActionEventArgs(col));
+        }
+
+        /// <summary>Writes a clicked check box, and its edit is over: left in edit, the view would write the box again when the cell is
+        /// left (CellValueChanged once more, the value unchanged), or write back a tick the program has taken away.</summary>
+        private void CommitCheckBox()
+        {
+            view.CommitEdit(DataGridViewDataErrorContexts.Commit);
+            if (view.CurrentCell is DataGridViewCheckBoxCell box) { box.EditingCellValueChanged = false; view.CancelEdit(); }
         }
 
         /// <summary>Drops the edit under way and the values typed into the new-record row.</summary>
