@@ -148,6 +148,41 @@ Public Class PropertyDialogTests
         Assert.Equal({"2 Expense Entry(ies) $4,200", "Insurance, Real Estate Taxes $4,200"}, seen)
     End Sub
 
+    ' In the rent roll a new unit without a Unit Type is refused; Escape drops that row, so the dialog is left without the
+    ' refusal coming back, and the unit entered before it is saved with the property.
+    <Fact>
+    Public Sub EscapeDropsARefusedNewUnit()
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Escape test " & New Random().Next(100000, 999999)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim messages As New List(Of String), units As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(RentRollForm), Sub(f)
+                                        Dim list As Object = Member(f, "gexRentRoll")
+                                        Try
+                                            TypeAndPress(list, 0, "Unit No", "1A")
+                                            TypeAndPress(list, 0, "Unit Type", "Apartment", Keys.Enter)
+                                            TypeAndPress(list, 1, "Unit No", "2B", Keys.Enter)
+                                            Dim view As DataGridView = CType(list, Control).Controls.OfType(Of DataGridView)().Single()
+                                            GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {Keys.Escape})
+                                            CType(Member(f, "cmdSave"), Control).Focus()
+                                        Finally
+                                            Save(f)
+                                        End Try
+                                    End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"the rent roll", Sub()
+                                  Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                                  EventHandlerTests.Click(window, "cmdRentRoll")
+                                  EventHandlerTests.Click(window, "cmdSave")
+                              End Sub},
+            {"the property again", Sub() units.AddRange(CType(Member(PropertyWindow(CInt(p.PropertyUC)), "gexRentRoll"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Unit No").Text))}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"You must enter a 'Unit Type'."}, messages)
+        Assert.Equal({"1A"}, units)
+    End Sub
+
     ' Cancel in the rent roll's import dialog, which ends it by Dispose alone, leaves the rent roll usable.
     <Fact>
     Public Sub CancelInTheRentRollImportLeavesTheRentRollUsable()

@@ -41,6 +41,13 @@ namespace Janus.Windows.GridEX
                 UpdateData();
                 return true;
             };
+            // Escape on the new-record row, once its cell's edit is dropped, drops what was typed into the row, as CancelCurrentEdit does.
+            ((GridView)view).EscapeDrops = () =>
+            {
+                if (view.IsCurrentCellInEditMode || GetRow()?.pending == null) return false;
+                CancelCurrentEdit();
+                return true;
+            };
             Controls.Add(view);
             view.CellValueNeeded += View_CellValueNeeded;
             view.CellValuePushed += View_CellValuePushed;
@@ -113,11 +120,12 @@ namespace Janus.Windows.GridEX
         }
 
         /// <summary>The view: Enter that ends an edit in the new-record row adds the record as well (the view takes that Enter
-        /// itself, and no KeyDown follows).</summary>
+        /// itself, and no KeyDown follows); Escape there drops the record.</summary>
         private sealed class GridView : DataGridView
         {
-            internal Func<bool> EnterAdds;
-            protected override bool ProcessDialogKey(Keys keyData) => (keyData == Keys.Enter && EnterAdds()) || base.ProcessDialogKey(keyData);
+            internal Func<bool> EnterAdds, EscapeDrops;
+            protected override bool ProcessDialogKey(Keys keyData) =>
+                (keyData == Keys.Enter && EnterAdds()) || (keyData == Keys.Escape && EscapeDrops()) || base.ProcessDialogKey(keyData);
             // Bound to nothing (the grid gives it its rows), it does not bind again when its form first makes a binding context (the
             // grid's first look at its list's position, maybe as the user clicks): that would drop its current cell.
             protected override void OnBindingContextChanged(EventArgs e) { }
@@ -651,7 +659,7 @@ namespace Janus.Windows.GridEX
             if (row == null || !(list is IBindingList bl)) return;
             var cancel = new CancelEventArgs();
             AddingRecord?.Invoke(this, cancel);
-            // Refused, the row keeps what was typed, for the user to correct (CancelCurrentEdit drops it).
+            // Refused, the row keeps what was typed, for the user to correct (Escape or CancelCurrentEdit drops it).
             if (cancel.Cancel) return;
             // The handler may have canceled the row's edit itself (CancelCurrentEdit).
             if (row.pending == null) return;
