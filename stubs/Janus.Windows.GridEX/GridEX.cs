@@ -124,8 +124,14 @@ namespace Janus.Windows.GridEX
         private sealed class GridView : DataGridView
         {
             internal Func<bool> EnterAdds, EscapeDrops;
-            protected override bool ProcessDialogKey(Keys keyData) =>
-                (keyData == Keys.Enter && EnterAdds()) || (keyData == Keys.Escape && EscapeDrops()) || base.ProcessDialogKey(keyData);
+            protected override bool ProcessDialogKey(Keys keyData)
+            {
+                if ((keyData == Keys.Enter && EnterAdds()) || (keyData == Keys.Escape && EscapeDrops())) return true;
+                bool editing = IsCurrentCellInEditMode, done = base.ProcessDialogKey(keyData);
+                // Mono leaves the keyboard with the hidden editor once Escape has dropped a cell's edit: the view takes it back.
+                if (editing && !IsCurrentCellInEditMode && keyData == Keys.Escape) Focus();
+                return done;
+            }
             // Bound to nothing (the grid gives it its rows), it does not bind again when its form first makes a binding context (the
             // grid's first look at its list's position, maybe as the user clicks): that would drop its current cell.
             protected override void OnBindingContextChanged(EventArgs e) { }
