@@ -18,32 +18,9 @@ Public Class ToolsLeadsTests
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
     End Sub
 
-    ' Tools > Duplicate Contacts > Duplicate Scan lists two contacts of the same name, their Duplicate
-    ' and Main boxes unticked.
-    <Fact>
-    Public Sub TheDuplicateScanListsTwoContactsOfTheSameName()
-        Dim userID As String = WindowsOpenTests.LogIn()
-        Dim book As New SRBusinessLogic.SRBLAddressBook
-        Dim codes As New List(Of String)
-        For i As Integer = 1 To 2
-            codes.Add(CStr(book.SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Lee", .LastName = "Kim" & userID, .FileAs = "Kim" & userID & ", Lee", .WhoEntered = userID})))
-        Next
-        ContactsFolderTests.ContactsFolder()
-        Dim listed As New List(Of String)
-        RunTool({"&Tools", "Duplicate Contacts"}, New Dictionary(Of Type, Action(Of Form)) From {
-            {GetType(DuplicateContactList), Sub(f)
-                                                EventHandlerTests.Click(f, "cmdDuplicateScan")
-                                                For Each row As DataRow In CType(f, DuplicateContactList).ContactsDataTable.Rows
-                                                    If codes.Contains(CStr(row("Hidden_ABookUniqueCode"))) Then listed.Add(String.Join("|", row("First Name"), row("Last Name"), row("Duplicate"), row("Main")))
-                                                Next
-                                                f.Close()
-                                            End Sub}})
-        Assert.Equal({"Lee|Kim" & userID & "|False|False", "Lee|Kim" & userID & "|False|False"}, listed)
-    End Sub
-
-    ' Main ticked on one Lee Kim and Duplicate on the other (each box clicked as the user clicks it), one click on
-    ' Process opens the merge with the duplicate listed once, and its Process keeps the main contact and marks the
-    ' duplicate deleted.
+    ' Tools > Duplicate Contacts > Duplicate Scan lists two contacts of the same name; Main ticked on one Lee Kim and
+    ' Duplicate on the other (each box clicked as the user clicks it), one click on Process opens the merge with the
+    ' duplicate listed once, and its Process keeps the main contact and marks the duplicate deleted.
     <Fact>
     Public Sub OneProcessMergesTheDuplicateIntoTheMainContact()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -59,6 +36,7 @@ Public Class ToolsLeadsTests
                                                 EventHandlerTests.Click(f, "cmdDuplicateScan")
                                                 Dim view As DataGridView = CType(EventHandlerTests.Member(f, "gxDupContacts"), Control).Controls.OfType(Of DataGridView)().Single()
                                                 Dim rows As List(Of Janus.Windows.GridEX.GridEXRow) = CType(EventHandlerTests.Member(f, "gxDupContacts"), Janus.Windows.GridEX.GridEX).GetRows().Where(Function(r) codes.Contains(CStr(r.Cells("Hidden_ABookUniqueCode").Value))).ToList()
+                                                Assert.Equal(2, rows.Count)
                                                 For Each tick As Object() In {New Object() {rows(0), "Main"}, New Object() {rows(1), "Duplicate"}}
                                                     view.CurrentCell = view(CStr(tick(1)), CType(tick(0), Janus.Windows.GridEX.GridEXRow).Position)
                                                     GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.CurrentCell.ColumnIndex, view.CurrentCell.RowIndex)})
