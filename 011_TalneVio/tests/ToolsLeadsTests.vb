@@ -111,7 +111,7 @@ Public Class ToolsLeadsTests
 
     ' Tools > My Leads: a lead of the user's is listed; its Return offers the return statuses, and the one
     ' chosen is saved with the lead, which Assign Leads then counts under Returned Cards, not Never Assigned,
-    ' and assigns again.
+    ' and assigns again, its response status reset.
     <Fact>
     Public Sub MyLeadsReturnSavesTheResponse()
         Dim userID As String = WindowsOpenTests.LogIn()
@@ -136,7 +136,7 @@ Public Class ToolsLeadsTests
         Assert.Equal("Return", (New SRBusinessLogic.SRBLLeads).GetLead(uc).LeadResponseStatus)
         Assert.Equal({"There are 1 leads in the system that meet your criteria.", "There are 1 leads in the system that meet your criteria.", "Leads have been assigned.  Would you like to view the log?"},
                      AssignLeads(userID, batch, "optNeverAssign", "optReturn"))
-        Assert.Equal(1, CInt(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT LeadAssignmentStatusUC_FK FROM tblLeads WHERE LeadUC = " & uc)))
+        Assert.Equal("1 0", TalneVio.Global.Functions.Data.GetDataFromSql("SELECT CAST(LeadAssignmentStatusUC_FK AS varchar(9)) + ' ' + CAST(LeadResponseStatusUC_FK AS varchar(9)) FROM tblLeads WHERE LeadUC = " & uc))
     End Sub
 
 End Class

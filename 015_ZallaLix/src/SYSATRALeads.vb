@@ -136,6 +136,7 @@ Public Class SYSATRALeads
         AddParameter("@LeadUC", SqlDbType.Int, 4, myLead.LeadUC)
         AddParameter("@LeadUserID_FK", SqlDbType.VarChar, 20, myLead.LeadUserID_FK)
         AddParameter("@LeadAssignmentStatusUC_FK", SqlDbType.Int, 4, myLead.LeadAssignmentStatusUC)
+        AddParameter("@LeadResponseStatusUC_FK", SqlDbType.Int, 4, myLead.LeadResponseStatusUC_FK)
         ExecuteStoredProcedure()
     End Function
 End Class

@@ -1217,10 +1217,12 @@ GO
 CREATE PROCEDURE usp_AssignLead
 	@LeadUC int,
 	@LeadUserID_FK varchar(20),
-	@LeadAssignmentStatusUC_FK int
+	@LeadAssignmentStatusUC_FK int,
+	@LeadResponseStatusUC_FK int
 AS
 SET NOCOUNT ON
-UPDATE tblLeads SET LeadUserID_FK = @LeadUserID_FK, LeadAssignmentStatusUC_FK = @LeadAssignmentStatusUC_FK WHERE LeadUC = @LeadUC
+UPDATE tblLeads SET LeadUserID_FK = @LeadUserID_FK, LeadAssignmentStatusUC_FK = @LeadAssignmentStatusUC_FK,
+	LeadResponseStatusUC_FK = @LeadResponseStatusUC_FK WHERE LeadUC = @LeadUC
 GO
 
 CREATE PROCEDURE usp_GetLead
