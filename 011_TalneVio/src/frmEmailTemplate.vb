@@ -29,10 +29,10 @@ Public Class frmEmailTemplate
         Dim f As New frmEmailTemplate
         f.teamuc = teamuc
         f.SetupScreenList()
-        f.RefreshTemplateList()
-        ' After the list is filled, because loading the first template raises the change events
-        ' that turn Save on.
+        ' Before the list is filled, because filling it raises SelectionChanged, whose CheckSave
+        ' would take an enabled Save for unsaved details.
         f.cmdSave.Enabled = False
+        f.RefreshTemplateList()
         TalneVioApp.MainForm.DisplayDialogForm(f)
     End Sub
 

@@ -394,6 +394,29 @@ Public Class CommandTests
         Assert.Equal({name & ": Final Walkthrough 3, Closing 7"}, seen)
     End Sub
 
+    ' Tools, Email Templates with a template stored opens straight to its window, with no question to save: the first
+    ' template listed is shown and Save is off.
+    <Fact>
+    Public Sub ToolsEmailTemplatesOpensWithNoQuestionWhenATemplateIsStored()
+        Dim user As String = LogInWithRights(True)
+        Call (New SRBusinessLogic.SRBLEmailTemplates).SaveEmailTemplate(New ZallaLix.clsEmailTemplate With {.EmailTemplateUC = "0", .EmailTemplateTableUC_FK = "1",
+            .EmailTemplateDescription = "Welcome " & user, .EmailTemplateSubject = "Hello", .EmailTemplateUseCodes = "False", .EmailTemplateDeleted = "False", .EmailTemplateWhoEnteredUserLogin_FK = user})
+        Dim seen As New List(Of String), messages As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmEmailTemplate), Sub(f)
+                                            Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexTemplates")
+                                            seen.Add(list.GetRows().First(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record).Cells("Description").Text)
+                                            seen.Add(EventHandlerTests.Member(f, "txtDescription").Text)
+                                            seen.Add(CStr(EventHandlerTests.Member(f, "cmdSave").Enabled))
+                                            f.Close()
+                                        End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"Email Templates", Sub() MenuItem("&Tools", "Email Templates").PerformClick()}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Empty(messages)
+        Assert.Equal({seen(0), seen(0), "False"}, seen)
+    End Sub
+
     ' Tools, Admin Options, Customizable Lists: a contact entry type typed into the new row of its list with its class
     ' type picked from the drop-down, and a state, each ended with Enter, are added and listed when their lists are
     ' chosen again, with no message on the way.
