@@ -124,6 +124,7 @@ Partial Public Class PropertyForm
         AddIncomeColDataTable = AddIncomeToDataTable(prop.AddIncomeCollection)
         ClosingCostsColDataTable = ClosingCostsToDataTable(prop.ClosingCostsCollection)
         FillGridExWithDataTable(gexRentRoll, rentrollcoldatatable, True, False, True, False, False, False)
+        FillGridExValueList(gexRentRoll, "SELECT PropertyClassificationUC as Value, PropertyClassificationType as Display FROM tblPropertyclassification WHERE PropertyClassificationIsUnit = 1", "Unit Type")
         FillGridExWithDataTable(gexExpenses, ExpenseColDataTable, True, False, True, False, False, False)
         txtTotalRentRoll.Value = SumColumn(rentrollcoldatatable, "Annual Rent")
         ' The stored rental income may have been entered in a calculator without a rent roll.

@@ -149,7 +149,7 @@ Public Class PropertyDialogTests
     End Sub
 
     ' In the rent roll a new unit without a Unit Type is refused; Escape drops that row, so the dialog is left without the
-    ' refusal coming back, and the unit entered before it is saved with the property.
+    ' refusal coming back, and the unit entered before it is saved with the property, which lists it with its type's name.
     <Fact>
     Public Sub EscapeDropsARefusedNewUnit()
         WindowsOpenTests.LogIn()
@@ -177,10 +177,10 @@ Public Class PropertyDialogTests
                                   EventHandlerTests.Click(window, "cmdRentRoll")
                                   EventHandlerTests.Click(window, "cmdSave")
                               End Sub},
-            {"the property again", Sub() units.AddRange(CType(Member(PropertyWindow(CInt(p.PropertyUC)), "gexRentRoll"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Unit No").Text))}}, drive, messages)
+            {"the property again", Sub() units.AddRange(CType(Member(PropertyWindow(CInt(p.PropertyUC)), "gexRentRoll"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Unit No").Text & " " & r.Cells("Unit Type").Text))}}, drive, messages)
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.Equal({"You must enter a 'Unit Type'."}, messages)
-        Assert.Equal({"1A"}, units)
+        Assert.Equal({"1A Apartment"}, units)
     End Sub
 
     ' Cancel in the rent roll's import dialog, which ends it by Dispose alone, leaves the rent roll usable.
