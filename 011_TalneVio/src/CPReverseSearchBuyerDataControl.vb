@@ -341,24 +341,24 @@ Partial Public Class CPReverseSearchBuyerDataControl
             ' GetBooleanFromString.
             .Needs1031 = CStr(chkNeeds1031.Checked)
             .Needs1031ByDate = txt1031Date.Text
-            .Needs1031Amount = txt1031Amount.Value
-            .Price = txtPrice.Value
-            .GRM = txtGRM.Value
-            .PricePerSqFt = txtPricePerSqFt.Value
-            .SqFt = txtSqFt.Value
+            .Needs1031Amount = txt1031Amount.Value & ""
+            .Price = txtPrice.Value & ""
+            .GRM = txtGRM.Value & ""
+            .PricePerSqFt = txtPricePerSqFt.Value & ""
+            .SqFt = txtSqFt.Value & ""
         End With
 
         If TypeOf Profile Is clsAddressBookSearchProfileBuyerCommercial Then
             With CType(Profile, clsAddressBookSearchProfileBuyerCommercial)
-                .CapRate = txtCapRate.Value
+                .CapRate = txtCapRate.Value & ""
                 .InvestmentTypeUC_FK = TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(Me.cmbInvestmentType)
-                .Units = txtUnits.Value
+                .Units = txtUnits.Value & ""
             End With
         ElseIf TypeOf Profile Is clsAddressBookSearchProfileBuyerResidential Then
             With CType(Profile, clsAddressBookSearchProfileBuyerResidential)
-                .Bathrooms = txtBaths.Value
-                .Bedrooms = txtBeds.Value
-                .NumFamilies = txtNumFamilies.Value
+                .Bathrooms = txtBaths.Value & ""
+                .Bedrooms = txtBeds.Value & ""
+                .NumFamilies = txtNumFamilies.Value & ""
                 .StylesOfHome = TalneVio.Global.Functions.Data.GetCommaSeparatedStringFromDataTable(CType(Me.gexStylesOfHome.DataSource, DataTable), "HiddenUC", False, "", False, ",", False)
             End With
         End If

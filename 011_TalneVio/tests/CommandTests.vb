@@ -86,7 +86,8 @@ Public Class CommandTests
     End Function
 
     ' Tools: Find People lists a contact's residential buyer profile and finds it by a price it takes, not by
-    ' one above its range; Find Transactions lists a saved sale and finds it by its property's name.
+    ' one above its range, and again by no price once the price box is emptied; Find Transactions lists a saved
+    ' sale and finds it by its property's name.
     <Fact>
     Public Sub ToolsSearchesFindASavedContactAndDeal()
         Dim user As String = LogInWithRights(True)
@@ -116,6 +117,11 @@ Public Class CommandTests
                                     EventHandlerTests.Click(f, "cmdSearch")
                                     found.Add(value & " " & String.Join(";", Listed(f, "gexResults")))
                                 Next
+                                price.SelectAll()
+                                price.SelectedText = ""
+                                EventHandlerTests.Raise(price, "Validating", New System.ComponentModel.CancelEventArgs)
+                                EventHandlerTests.Click(f, "cmdSearch")
+                                found.Add("emptied " & String.Join(";", Listed(f, "gexResults")))
                             End Sub},
             {"Find Transactions", Sub()
                                       MenuItem("&Tools", "Find Transactions").PerformClick()
@@ -129,8 +135,9 @@ Public Class CommandTests
         Assert.Contains(buyer.FileAs, found(0))
         Assert.Contains(buyer.FileAs, found(1))
         Assert.Equal("900000 ", found(2))
+        Assert.Contains(buyer.FileAs, found(3))
         Assert.Equal({"No results found."}, messages)
-        Assert.Contains("Plaza sale " & user, found(3))
+        Assert.Contains("Plaza sale " & user, found(4))
     End Sub
 
     ' File's Print and Print Preview are usable only where the folder's view prints: greyed in the list folders, usable
