@@ -53,16 +53,31 @@ Public Class PropertyDialogTests
         Return Application.OpenForms.OfType(Of PropertyForm)().Single(Function(x) x.UniqueCode = uc)
     End Function
 
+    ' A property saved under a name of its own, the user logged in and the main window open.
+    Private Shared Function NewProperty(ByVal name As String) As ZallaLix.clsProperty
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = name & " " & New Random().Next(100000, 999999)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Return p
+    End Function
+
+    ' The property's window opens one of its dialogs with the button, and is saved once the dialog is over.
+    Private Shared Function DialogThenSave(ByVal p As ZallaLix.clsProperty, ByVal button As String) As Action
+        Return Sub()
+                   Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
+                   EventHandlerTests.Click(window, button)
+                   EventHandlerTests.Click(window, "cmdSave")
+               End Sub
+    End Function
+
     ' The expense, rent roll and reserve dialogs list their rows (the blank row the expenses keep, the new-unit row)
     ' after their columns are set up; an expense typed into the blank row and a unit typed into the new-unit row are
     ' kept with their totals; the reserves of $2 a sq ft on the property's 1,850 sq ft and $1,500 save as 5,200 (the caller's box
     ' was given the text "$5,200"); all of it is back when the property is opened again.
     <Fact>
     Public Sub TheFinancialDialogsShowTheirRowsAndKeepWhatIsTyped()
-        WindowsOpenTests.LogIn()
-        WindowsOpenTests.WithMainWindow()
-        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Dialog test " & New Random().Next(100000, 999999)}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim p As ZallaLix.clsProperty = NewProperty("Dialog test")
         Dim seen As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(ExpenseForm), Sub(f)
@@ -114,10 +129,7 @@ Public Class PropertyDialogTests
     ' blank row following each; saved with the property, they are there when it is opened again.
     <Fact>
     Public Sub ExpensesTypedWithTabAreKeptAndTotalled()
-        WindowsOpenTests.LogIn()
-        WindowsOpenTests.WithMainWindow()
-        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Expense test " & New Random().Next(100000, 999999)}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim p As ZallaLix.clsProperty = NewProperty("Expense test")
         Dim seen As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(ExpenseForm), Sub(f)
@@ -134,11 +146,7 @@ Public Class PropertyDialogTests
                                        End Try
                                    End Sub}}
         Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
-            {"the expenses", Sub()
-                                 Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
-                                 EventHandlerTests.Click(window, "cmdExpenses")
-                                 EventHandlerTests.Click(window, "cmdSave")
-                             End Sub},
+            {"the expenses", DialogThenSave(p, "cmdExpenses")},
             {"the property again", Sub()
                                        Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
                                        Dim list As Janus.Windows.GridEX.GridEX = Member(window, "gexExpenses")
@@ -152,10 +160,7 @@ Public Class PropertyDialogTests
     ' refusal coming back, and the unit entered before it is saved with the property, which lists it with its type's name.
     <Fact>
     Public Sub EscapeDropsARefusedNewUnit()
-        WindowsOpenTests.LogIn()
-        WindowsOpenTests.WithMainWindow()
-        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Escape test " & New Random().Next(100000, 999999)}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim p As ZallaLix.clsProperty = NewProperty("Escape test")
         Dim messages As New List(Of String), units As New List(Of String)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(RentRollForm), Sub(f)
@@ -172,11 +177,7 @@ Public Class PropertyDialogTests
                                         End Try
                                     End Sub}}
         Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
-            {"the rent roll", Sub()
-                                  Dim window As PropertyForm = PropertyWindow(CInt(p.PropertyUC))
-                                  EventHandlerTests.Click(window, "cmdRentRoll")
-                                  EventHandlerTests.Click(window, "cmdSave")
-                              End Sub},
+            {"the rent roll", DialogThenSave(p, "cmdRentRoll")},
             {"the property again", Sub() units.AddRange(CType(Member(PropertyWindow(CInt(p.PropertyUC)), "gexRentRoll"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Unit No").Text & " " & r.Cells("Unit Type").Text))}}, drive, messages)
         Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
         Assert.Equal({"You must enter a 'Unit Type'."}, messages)
@@ -186,10 +187,7 @@ Public Class PropertyDialogTests
     ' Cancel in the rent roll's import dialog, which ends it by Dispose alone, leaves the rent roll usable.
     <Fact>
     Public Sub CancelInTheRentRollImportLeavesTheRentRollUsable()
-        WindowsOpenTests.LogIn()
-        WindowsOpenTests.WithMainWindow()
-        Dim p As New ZallaLix.clsProperty With {.PropertyFileAsName = "Import test " & New Random().Next(100000, 999999)}
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(p))
+        Dim p As ZallaLix.clsProperty = NewProperty("Import test")
         Dim usable As New List(Of Boolean)
         Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
             {GetType(RentRollForm), Sub(f)
