@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Action plans (issue 49): a template made in Tools > Action Plan Templates, applied to a contact in its window's
+''' Action plans: a template made in Tools > Action Plan Templates, applied to a contact in its window's
 ''' Action Plan tab, and its steps processed in Tools > Email and Document Processing.
 ''' </summary>
 Public Class ActionPlanTests

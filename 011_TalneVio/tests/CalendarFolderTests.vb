@@ -1,9 +1,9 @@
 Imports Xunit
 
 ''' <summary>
-''' The Calendar folder (issue 28) opened in the main window after a login shows the appointments
-''' the database holds, and its toolbar's commands reach the view's CommandClick by key (issue 11);
-''' its appointments are kept, reopened, deleted and reminded, its views scroll (issue 41).
+''' The Calendar folder opened in the main window after a login shows the appointments
+''' the database holds, and its toolbar's commands reach the view's CommandClick by key;
+''' its appointments are kept, reopened, deleted and reminded, its views scroll.
 ''' </summary>
 Public Class CalendarFolderTests
 

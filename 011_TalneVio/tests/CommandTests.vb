@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' The command bars, tabs and combos of the program's windows (issue 11) as a user works them: a
+''' The command bars, tabs and combos of the program's windows as a user works them: a
 ''' command's toolbar or menu item clicked, a tab selected, a combo item picked, each seen through
 ''' the handler the window joins to it.
 ''' </summary>

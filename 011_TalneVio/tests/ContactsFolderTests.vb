@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The Contacts folder as the main window opens it (issue 44): contacts added through New are listed
+''' The Contacts folder as the main window opens it: contacts added through New are listed
 ''' at once, found by the quick search, opened by Open and a double-click, edited and deleted; the
 ''' contact window's parts (company contacts, profiles, activities, report, appointment, e-mail).
 ''' </summary>

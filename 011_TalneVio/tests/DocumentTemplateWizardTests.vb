@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' Document templates (issue 49 follow-up): a document chosen in the import wizard of Tools > Document Templates.
+''' Document templates: a document chosen in the import wizard of Tools > Document Templates.
 ''' </summary>
 Public Class DocumentTemplateWizardTests
     Implements IDisposable

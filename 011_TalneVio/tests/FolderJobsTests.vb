@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' The To Do, Documents and Calculators folders as the main window opens them (issue 42): to-dos
+''' The To Do, Documents and Calculators folders as the main window opens them: to-dos
 ''' listed as soon as saved, opened, edited and deleted; documents imported as a copy and made new;
 ''' each calculator computing, clearing and printing.
 ''' </summary>

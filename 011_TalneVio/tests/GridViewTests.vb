@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The folder lists of the main window (issue 10): a GridEX view as the program joins it.
+''' The folder lists of the main window: a GridEX view as the program joins it.
 ''' </summary>
 Public Class GridViewTests
 

@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Imports Xunit
 
 ''' <summary>
-''' Admin Options > Database > Export Data (issue 50): the local database copied into a network one on another data
+''' Admin Options > Database > Export Data: the local database copied into a network one on another data
 ''' server (the second stand-in, SQLSTUB2_PORT) through the export wizard, and View Imports on the network database
 ''' undoing it; the demo's Basic level is refused the export.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' The program's work with Office (issue 23), against the Office stand-ins: a grid exported to Excel
+''' The program's work with Office, against the Office stand-ins: a grid exported to Excel
 ''' and read back by the Excel import; an appointment synchronized to Outlook and found there again.
 ''' </summary>
 Public Class OfficeTests

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The Properties and Transactions folders and the property window's deals (issue 39), reached as a user reaches
+''' The Properties and Transactions folders and the property window's deals, reached as a user reaches
 ''' them: the main window's folders and commands, the wizard, the property window and the dialogs they open.
 ''' </summary>
 Public Class PropertyDealTests

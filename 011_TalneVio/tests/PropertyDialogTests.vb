@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' The property window's financial dialogs as a user works in them (issues 36 and 43): what they list, what is
+''' The property window's financial dialogs as a user works in them: what they list, what is
 ''' typed into their lists, and the dialogs they open in turn.
 ''' </summary>
 Public Class PropertyDialogTests

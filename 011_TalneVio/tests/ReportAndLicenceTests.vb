@@ -2,8 +2,8 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' A report as the report viewer makes and exports it (issue 24), and a licence key refused on the
-''' start's registration window (issue 26).
+''' A report as the report viewer makes and exports it, and a licence key refused on the
+''' start's registration window.
 ''' </summary>
 Public Class ReportAndLicenceTests
 

@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Imports Xunit
 
 ''' <summary>
-''' The program's start (issue 28) on a database the installer has just made: the first user asked
+''' The program's start on a database the installer has just made: the first user asked
 ''' for by frmStartup, the login through frmLogin, a wrong password refused with the program's message.
 ''' </summary>
 Public Class StartTests

@@ -1,8 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' The Tools menu's duplicate contacts and leads windows as the main window opens them (issue 49): the
-''' duplicate scan, the lead assignment's Get Count and Assign, My Leads' response (issue 57).
+''' The Tools menu's duplicate contacts and leads windows as the main window opens them: the
+''' duplicate scan, the lead assignment's Get Count and Assign, My Leads' response.
 ''' </summary>
 Public Class ToolsLeadsTests
     Implements IDisposable

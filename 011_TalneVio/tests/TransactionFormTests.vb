@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The deal window (issue 40) as the program opens it (TransactionForm.OpenForm), with the list and
+''' The deal window as the program opens it (TransactionForm.OpenForm), with the list and
 ''' details controls of the deal's type: bids, quotes and offers added, selected, deleted and kept
 ''' after the window is opened again; the commands Find matching contacts and Print.
 ''' </summary>

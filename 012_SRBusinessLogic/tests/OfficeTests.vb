@@ -3,7 +3,7 @@ Imports Xunit
 Imports SRBusinessLogic
 
 ''' <summary>
-''' Documents made from Word templates (issue 23) against the Word stand-in and the installed database.
+''' Documents made from Word templates against the Word stand-in and the installed database.
 ''' </summary>
 Public Class SRBLDocumentFromTemplateCreationTests
 
