@@ -327,7 +327,7 @@ Public Class EmailDocProcess
             Dim rowDocType As String
 
             'All the documents selected shd be set to true
-            EmailDocList.Rows(row).Item(0) = CType(True, Boolean)
+            EmailDocList.Rows(row).Item(0) = True
             SelectedRecords = SelectedRecords + 1
 
             cmdPreview.Enabled = True
@@ -362,7 +362,7 @@ Public Class EmailDocProcess
             SelectedRecords = SelectedRecords - 1
 
             Dim row As Integer = gexEmailDoc.Row()
-            EmailDocList.Rows(row).Item(0) = CType(False, Boolean)
+            EmailDocList.Rows(row).Item(0) = False
             If SelectedRecords < 1 Then
                 cmdPreview.Enabled = False
             End If
@@ -432,7 +432,7 @@ Public Class EmailDocProcess
         EmailSelected = 0
         For i = 0 To SelectedRecords - 1
             rowDocType = CType(EmailDocList.Rows(i).Item(5), String)
-            EmailDocList.Rows(i).Item(0) = CType(True, Boolean)
+            EmailDocList.Rows(i).Item(0) = True
 
             Select Case rowDocType
                 Case "Create Document"
@@ -453,7 +453,7 @@ Public Class EmailDocProcess
         ' SelectedRecords is only borrowed as the loop bound here. InitializeCountsAndCommands
         ' then resets it to 0.
         For i = 0 To SelectedRecords - 1
-            EmailDocList.Rows(i).Item(0) = CType(False, Boolean)
+            EmailDocList.Rows(i).Item(0) = False
         Next
         InitializeCountsAndCommands()
     End Sub

@@ -246,8 +246,8 @@ Public Class ErrorHandling
                 Dim ext As String
                 ' The base name and extension always come from the fixed log name, so archives sit
                 ' beside the live log in the Logs folder.
-                PartOfName = FenriLio.Functions.Document.GetDocumentNameWOExtFromPath(CStr("SRErrLog.log"))
-                ext = FenriLio.Functions.Document.GetFileExtension(CStr("SRErrLog.log"))
+                PartOfName = FenriLio.Functions.Document.GetDocumentNameWOExtFromPath("SRErrLog.log")
+                ext = FenriLio.Functions.Document.GetFileExtension("SRErrLog.log")
                 Dim NewLoggingDate As String
                 ' The "M-d-yyyy" format keeps slashes out of the archive name, since they are not
                 ' allowed in file names.

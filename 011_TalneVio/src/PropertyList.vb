@@ -143,7 +143,7 @@ Public Class PropertyList
             Dim fCond As Janus.Windows.GridEX.GridEXFormatCondition
             ' Rows whose Hidden_Exported equals 1 are drawn gray and italic. This is what the
             ' hidden "Italicized Results" note refers to.
-            fCond = New Janus.Windows.GridEX.GridEXFormatCondition(gexResults.RootTable.Columns("Hidden_Exported"), Janus.Windows.GridEX.ConditionOperator.Equal, CInt(1))
+            fCond = New Janus.Windows.GridEX.GridEXFormatCondition(gexResults.RootTable.Columns("Hidden_Exported"), Janus.Windows.GridEX.ConditionOperator.Equal, 1)
             fCond.FormatStyle.ForeColor = Color.Gray
             fCond.FormatStyle.FontItalic = Janus.Windows.GridEX.TriState.True
             gexResults.RootTable.FormatConditions.Add(fCond)
