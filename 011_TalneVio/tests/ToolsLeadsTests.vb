@@ -63,7 +63,7 @@ Public Class ToolsLeadsTests
         For Each first As String In {"Ann", "Bob"}
             Dim contact As Integer = (New SRBusinessLogic.SRBLAddressBook).SaveContactInfo(userID, New ZallaLix.clsAddressBookIndividual With {.FirstName = first, .LastName = "Lead" & userID,
                 .FileAs = "Lead" & userID & ", " & first, .ABookImportBatchUC_FK = CStr(batch), .WhoEntered = userID})
-            leads.Add((New SRBusinessLogic.SRBLLeads).SaveLead(New ZallaLix.clsLead With {.LeadABookUC_FK = contact, .LeadAssignmentStatusUC = 2}))
+            leads.Add((New SRBusinessLogic.SRBLLeads).SaveLead(New ZallaLix.clsLead With {.LeadABookUC_FK = contact, .LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned}))
         Next
         Return leads
     End Function
@@ -117,7 +117,7 @@ Public Class ToolsLeadsTests
         Dim userID As String = WindowsOpenTests.LogIn()
         Dim batch As Integer
         Dim uc As Integer = NewLeads(userID, batch)(0)
-        Call (New SRBusinessLogic.SRBLLeads).AssignLeads(New ZallaLix.clsLead With {.LeadUC = uc, .LeadUserID_FK = userID, .LeadAssignmentStatusUC = 1})
+        Call (New SRBusinessLogic.SRBLLeads).AssignLeads(New ZallaLix.clsLead With {.LeadUC = uc, .LeadUserID_FK = userID, .LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eAssigned})
         ContactsFolderTests.ContactsFolder()
         Dim offered As New List(Of String)
         RunTool({"&Tools", "My Leads"}, New Dictionary(Of Type, Action(Of Form)) From {

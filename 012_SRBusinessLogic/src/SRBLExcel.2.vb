@@ -238,7 +238,7 @@ skipthis:
                                     If ContactUniqueCode > 0 And ImportAsLeads Then
                                         ql = New ZallaLix.clsLead
                                         ql.LeadABookUC_FK = ContactUniqueCode
-                                        ql.LeadAssignmentStatusUC = 2
+                                        ql.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned
                                         manlead.SaveLead(ql)
                                         ql = Nothing
                                     End If

@@ -29,7 +29,7 @@ Public Class DatabaseFunctionsTests
         Dim bl As New SRBLCommissions
         Assert.Equal(480000.0, Val(bl.GetSummaryCommissionsForDeal(pooled).CommissionBusinessAmount))
 
-        Dim uc As Long = bl.SaveCommissions(New ZallaLix.clsCommissions With {.CommissionDealUC_FK = deal.DealUC, .CommissionTableUC_FK = 11,
+        Dim uc As Long = bl.SaveCommissions(New ZallaLix.clsCommissions With {.CommissionDealUC_FK = deal.DealUC, .CommissionTableUC_FK = FenriLio.Enums.eTables.eBidTable,
             .CommissionRecordUC_FK = deal.DealBrokerageBidCollection(1).DealBrokerageBidUC, .CommissionBusinessAmount = "480000",
             .CommissionFeePercent = "5", .CommissionFeeDollar = "24000", .CommissionFeeEnteredValue = 1, .CommissionWhoEnteredUserLogin_FK = "agent",
             .CommissionDetailsCollection = New ZallaLix.clsCommissionDetailsCollection})

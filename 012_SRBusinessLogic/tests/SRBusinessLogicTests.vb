@@ -100,7 +100,7 @@ Public Class SRBLCommissionsTests
     Public Sub SavedCommissionComesBackWithItsSplitsTotalledByKind()
         Dim bl As New SRBLCommissions
         Dim record As Integer = New Random().Next(100000, 900000)
-        Dim c As New ZallaLix.clsCommissions With {.CommissionDealUC_FK = 1, .CommissionTableUC_FK = 11, .CommissionRecordUC_FK = record,
+        Dim c As New ZallaLix.clsCommissions With {.CommissionDealUC_FK = 1, .CommissionTableUC_FK = FenriLio.Enums.eTables.eBidTable, .CommissionRecordUC_FK = record,
             .CommissionBusinessAmount = "250000", .CommissionFeePercent = "6", .CommissionFeeDollar = "15000", .CommissionFeeEnteredValue = 1,
             .CommissionWhoEnteredUserLogin_FK = "admin", .CommissionDetailsCollection = New ZallaLix.clsCommissionDetailsCollection}
         c.CommissionDetailsCollection.Add(Split(1, "1000"))

@@ -1140,7 +1140,7 @@ Public Class SYSATRADatabaseUpdates
                 ' this save. The link below uses the DealUC that objDeal holds after SaveDeal.
                 objDeal.DealUC = ""
                 objDeal.PropertyUC_FK = propuc_fk
-                objDeal.DealType_FK = 1
+                objDeal.DealType_FK = FenriLio.Enums.eDealTypes.eFinancingDeal
                 objDeal.DealName = dtprop.Rows(i).Item("PropertyFileAsName") & ""
                 ' When the property has no file-as name, its key is used. Property 57 with no
                 ' name gives "57-Financing".
@@ -1188,7 +1188,7 @@ Public Class SYSATRADatabaseUpdates
 
                 objDeal.DealUC = ""
                 objDeal.PropertyUC_FK = propuc_fk
-                objDeal.DealType_FK = 2
+                objDeal.DealType_FK = FenriLio.Enums.eDealTypes.eBrokerageDeal
                 objDeal.DealName = dtprop.Rows(i).Item("PropertyFileAsName") & ""
                 If objDeal.DealName = "" Then
                     objDeal.DealName = dtprop.Rows(i).Item("PropertyUC") & ""
@@ -1230,7 +1230,7 @@ Public Class SYSATRADatabaseUpdates
 
                 objDeal.DealUC = ""
                 objDeal.PropertyUC_FK = propuc_fk
-                objDeal.DealType_FK = 3
+                objDeal.DealType_FK = FenriLio.Enums.eDealTypes.eLeasingDeal
                 objDeal.DealName = dtprop.Rows(i).Item("PropertyFileAsName") & ""
                 If objDeal.DealName = "" Then
                     objDeal.DealName = dtprop.Rows(i).Item("PropertyUC") & ""

@@ -258,7 +258,7 @@ Public Class SYSATRADeal
             d.Notes = objNotes.GetNote(UniqueCode)
             ' Price analysis and additional sale info are loaded only for deal type 2. Other types
             ' get Nothing, so SaveDeal does not write them back.
-            If CDbl(d.DealType_FK) = 2 Then
+            If CDbl(d.DealType_FK) = FenriLio.Enums.eDealTypes.eBrokerageDeal Then
                 d.PriceAnalysis = objPriceAnalysis.GetPriceAnalysis(UniqueCode)
                 d.AdditionalSaleInfo = objAdditionalSaleInfo.GetAdditionalSaleInfo(UniqueCode)
             Else

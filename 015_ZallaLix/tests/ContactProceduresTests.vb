@@ -262,12 +262,12 @@ Public Class ContactProceduresTests
         Dim lead As New clsLead
         lead.LeadUC = 0
         lead.LeadABookUC_FK = contact
-        lead.LeadAssignmentStatusUC = 1
+        lead.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eAssigned
         Dim uc As Integer = da.SaveLead(lead)
         Assert.True(uc > 0)
 
         lead.LeadFollowUpDate = "5/6/2026"
-        lead.LeadAssignmentStatusUC = 2
+        lead.LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eUnassigned
         lead.LeadResponseStatusUC_FK = 0
         da.SaveLead(lead)
         lead.LeadUserID_FK = "agent7"

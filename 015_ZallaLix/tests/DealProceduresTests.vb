@@ -260,7 +260,7 @@ Public Class DealProceduresTests
         Dim comm As New SYSATRACommissions(Company, App)
         Dim c As New clsCommissions
         c.CommissionDetailsCollection = New clsCommissionDetailsCollection
-        c.CommissionTableUC_FK = 11
+        c.CommissionTableUC_FK = FenriLio.Enums.eTables.eBidTable
         c.CommissionRecordUC_FK = 987654
         c.CommissionBusinessAmount = "100000"
         c.CommissionFeePercent = "6"

@@ -73,15 +73,15 @@ Public Class Deals
 
         If Not dealuc = 0 Then
             Dim sql As String
-            If dealtype = 1 Then ' Funding
+            If dealtype = FenriLio.Enums.eDealTypes.eFinancingDeal Then
                 sql = "SELECT  DealFinancingDealUC_FK AS UC " & _
                                "FROM tblDealFinancing " & _
                                "WHERE DealFinancingUC=" & dealuc
             End If
-            If dealtype = 2 Then ' Brokerage
+            If dealtype = FenriLio.Enums.eDealTypes.eBrokerageDeal Then
                 sql = "SELECT DealBrokerageDealUC_FK AS UC FROM tblDealBrokerage WHERE DealBrokerageUC=" & dealuc
             End If
-            If dealtype = 3 Then ' Leasing
+            If dealtype = FenriLio.Enums.eDealTypes.eLeasingDeal Then
                 sql = "SELECT DealLeasingDealUC_FK AS UC FROM tblDealLeasing WHERE DealLeasingUC=" & dealuc
             End If
             Dim dt As DataTable = Data.GetDataTable(sql)
