@@ -822,12 +822,12 @@ namespace SqlServerStub
                     if (Values.Tds(type, 0) == null) type = staticType(i);
                     if (type != null && type.StartsWith("col:")) type = null;
                     int maxLen = 0;
-                    bool anyLong = false, anyDouble = false, anyText = false, anyBlob = false, big = false;
+                    bool anyDouble = false, anyText = false, anyBlob = false, big = false;
                     foreach (var r in rows)
                     {
                         var v = r[i];
                         if (v is string) { anyText = true; maxLen = Math.Max(maxLen, ((string)v).Length); }
-                        else if (v is long) { anyLong = true; if ((long)v > int.MaxValue || (long)v < int.MinValue) big = true; }
+                        else if (v is long) { if ((long)v > int.MaxValue || (long)v < int.MinValue) big = true; }
                         else if (v is double) anyDouble = true;
                         else if (v is byte[]) { anyBlob = true; maxLen = Math.Max(maxLen, ((byte[])v).Length); }
                     }

@@ -471,7 +471,7 @@ namespace SqlServerStub
             }
             if (Is("INDEX"))
             {
-                p++; string ix = Ident(); Expect("ON"); string tb = TableNameRaw(out bool tmp);
+                p++; string ix = Ident(); Expect("ON"); string tb = TableNameRaw(out _);
                 var sb = new StringBuilder("CREATE INDEX IF NOT EXISTS " + Q(tb + "." + ix) + " ON " + Q(tb) + " (");
                 bool unique = IndexUnique();
                 if (unique) sb.Insert(7, "UNIQUE ");
@@ -557,7 +557,7 @@ namespace SqlServerStub
                     continue;
                 }
                 string name = Ident(); colNames.Add(name);
-                string type, rest = "";
+                string type;
                 if (Is("AS")) { p++; string ty; var e = Expr(out ty); cols.Add(new[] { name, "", "" }); continue; } // computed column: kept as a plain column
                 type = TypeName();
                 var extra = new StringBuilder();
@@ -580,7 +580,7 @@ namespace SqlServerStub
                     if (Accept("ROWGUIDCOL") || Accept("SPARSE")) continue;
                     if (Is("FOREIGN") || Is("REFERENCES"))
                     {
-                        Accept("FOREIGN"); Accept("KEY"); Expect("REFERENCES"); TableNameRaw(out bool tt);
+                        Accept("FOREIGN"); Accept("KEY"); Expect("REFERENCES"); TableNameRaw(out _);
                         if (AcceptOp("(")) { while (!AcceptOp(")")) p++; }
                         while (Is("ON") || Is("NOT")) { p++; if (Accept("FOR")) { p++; continue; } p++; if (Accept("NO") || Accept("SET")) p++; else Accept("CASCADE"); }
                         continue;
@@ -611,7 +611,7 @@ namespace SqlServerStub
 
         Stmt AlterTable()
         {
-            string tb = TableNameRaw(out bool temp);
+            string tb = TableNameRaw(out _);
             var s = new Stmt { Kind = "block", Body = new List<Stmt>() };
             if (Accept("WITH")) { if (!Accept("CHECK")) Expect("NOCHECK"); }
             if (Accept("ADD"))
@@ -682,10 +682,10 @@ namespace SqlServerStub
                 if (what == "DATABASE") { s.Body.Add(new Stmt { Kind = "dropdb", Name = Ident(), Flag = ifExists }); continue; }
                 if (what == "INDEX")
                 {
-                    string a = Ident(), b2 = null; if (AcceptOp(".")) b2 = Ident(); else if (Accept("ON")) { b2 = a; a = TableNameRaw(out bool tt); }
+                    string a = Ident(), b2 = null; if (AcceptOp(".")) b2 = Ident(); else if (Accept("ON")) { b2 = a; a = TableNameRaw(out _); }
                     s.Body.Add(new Stmt { Kind = "sql", Sql = "DROP INDEX IF EXISTS " + Q(a + "." + b2) }); continue;
                 }
-                string name = what == "TABLE" ? TableNameRaw(out bool tmp) : ObjectName();
+                string name = what == "TABLE" ? TableNameRaw(out _) : ObjectName();
                 s.Body.Add(new Stmt { Kind = "drop", Name = name, Name2 = what, Flag = ifExists });
             } while (AcceptOp(","));
             return s;
@@ -706,10 +706,9 @@ namespace SqlServerStub
 
         string TableName()
         {
-            bool temp; string n = TableNameRaw(out temp);
+            string n = TableNameRaw(out _);
             int dot = n.IndexOf('.');
-            string sql = dot > 0 ? Q(n.Substring(0, dot)) + "." + Q(n.Substring(dot + 1)) : Q(Db2Sys(n));
-            return sql;
+            return dot > 0 ? Q(n.Substring(0, dot)) + "." + Q(n.Substring(dot + 1)) : Q(Db2Sys(n));
         }
 
         // system tables the programs read
@@ -745,7 +744,7 @@ namespace SqlServerStub
         Stmt Insert()
         {
             Accept("INTO");
-            string tb = TableNameRaw(out bool temp); string tsql = TableName2(tb);
+            string tb = TableNameRaw(out _); string tsql = TableName2(tb);
             var cols = db.Columns(tb);
             var list = new List<string>();
             if (IsOp("(") && Peek().K == K.Id && Peek().U != "SELECT")
@@ -807,7 +806,7 @@ namespace SqlServerStub
         Stmt Update()
         {
             string top = Top();
-            string target = TableNameRaw(out bool temp);
+            string target = TableNameRaw(out _);
             if (Accept("WITH")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
             Expect("SET");
             var sets = new List<KeyValuePair<string, string>>();
@@ -867,7 +866,7 @@ namespace SqlServerStub
         {
             string top = Top();
             Accept("FROM");
-            string target = TableNameRaw(out bool temp);
+            string target = TableNameRaw(out _);
             if (Accept("WITH")) { ExpectOp("("); while (!AcceptOp(")")) p++; }
             string ty;
             if (Accept("FROM"))
@@ -1006,7 +1005,7 @@ namespace SqlServerStub
                         else if (ty != "*" && !IsColumnRef(e)) sb.Append(" AS \"\"");
                         if (firstSelect) { if (types != null) types.AddRange(StarTypes(ty, starOf) ?? new List<string> { ty }); if (assign != null) assign.Add(asg); }
                     } while (AcceptOp(","));
-                    if (Accept("INTO")) { into = TableNameRaw(out bool tmp); }
+                    if (Accept("INTO")) { into = TableNameRaw(out _); }
                     if (Accept("FROM")) sb.Append(" FROM " + FromSql(FromItems()));
                     string t2;
                     if (Accept("WHERE")) sb.Append(" WHERE " + Expr(out t2));
