@@ -712,7 +712,7 @@ namespace Janus.Windows.Schedule
 			}
 
 			Region region2 = null;
-			if (this.state == AppointmentState.Normal)
+			if (this.state == AppointmentState.Focus)
 			{
 				if (this.schedule.ContainsFocus)
 				{
@@ -733,7 +733,7 @@ namespace Janus.Windows.Schedule
 			{
 				rectangle = this.DrawStartTime(graph, rectangle, fStyle1);
 				this.timeRectangle = this.Bounds;
-				this.timeRectangle.Width = rectangle.Left;
+				this.timeRectangle.Width = rectangle.Left - this.Bounds.Left;
 				format.Alignment = StringAlignment.Near;
 			}
 			else
