@@ -2607,8 +2607,8 @@ namespace Janus.Windows.Schedule
 			int d = refDate.Month + increment;
 			if (d > 12)
 			{
-				y += d / 12;
-				d -= 12 * (d / 12);
+				y += (d - 1) / 12;
+				d -= 12 * ((d - 1) / 12);
 			}
 			else if (d == 0)
 			{
@@ -2980,8 +2980,10 @@ namespace Janus.Windows.Schedule
 						for (col = 0; col <= this.months.GetUpperBound(1); col++)
 						{
 							month = this.months[row, col];
-							// Builds the date in the shown month's year. 29 February projected
-							// into a year that is not a leap year throws here.
+							// Builds the date in the shown month's year. 29 February is skipped
+							// for a year that is not a leap year.
+							if (date.Month == 2 && date.Day == 29 && !DateTime.IsLeapYear(month.Year))
+								continue;
 							dateInYear = new DateTime(month.Year, date.Month, date.Day);
 							if (dateInYear > month.Days.Start && dateInYear < month.Days.End)
 							{
@@ -3169,7 +3171,7 @@ namespace Janus.Windows.Schedule
 							if (this.months.Length > 1)
 								lastMonth = this.firstMonth.AddMonths(this.months.Length - 1);
 							else
-								lastMonth = this.firstMonth.AddMonths(this.months.Length);
+								lastMonth = this.firstMonth;
 							lastMonth = new DateTime(lastMonth.Year, lastMonth.Month, DateTime.DaysInMonth(lastMonth.Year, lastMonth.Month));
 							if (this.currentDay > lastMonth)
 							{
