@@ -35,6 +35,9 @@ namespace Janus.Windows.Schedule.Design {
 				list.Items.Add(new ListEntry(-2, "(Background image)"));
 			}
 			list.Items.Add(new ListEntry(-1, "(none)"));
+			if (currentSelected == -1) {
+				checkIndex = list.Items.Count-1;
+			}
 			if (myImages != null) {
 				for (int baseImagesCounter=0;baseImagesCounter<myImages.Images.Count;baseImagesCounter++) {
 					list.Items.Add(new ListEntry(baseImagesCounter, "Index " + baseImagesCounter));
@@ -44,7 +47,7 @@ namespace Janus.Windows.Schedule.Design {
 				}
 			}
 					
-			// When the current value is -1, -2 or out of range, the first row is selected, so a -2
+			// When the current value is -2 or out of range, the first row is selected, so a -2
 			// value lands on the background entry only when that entry exists.
 			if (checkIndex == -1) {
 				list.SelectedIndex = 0;
