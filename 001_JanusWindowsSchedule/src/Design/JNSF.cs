@@ -345,6 +345,8 @@ namespace Janus.Windows.Schedule.Design
         /// </summary>
         private void SetSelectedItem(object value) {
             if (selectedItem != value) {
+                if ((currentEditor != null) && !currentEditor.CommitChanges())
+                    return;
                 selectedItem = value;
                 if ((selectedItem == null) || (selectedItem is WorkingHoursSchema))
                     SetCurrentEditor(null);
