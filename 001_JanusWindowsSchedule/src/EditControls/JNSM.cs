@@ -75,8 +75,8 @@ namespace Janus.Windows.Schedule.EditControls
 			get { return this._selectedIndex; }
 			set
 			{
-				// The range test checks the current index, not the incoming value.
-				if (_selectedIndex < -1 || (_items != null && _selectedIndex > _items.Length - 1))
+				// The range test checks the incoming value.
+				if (value < -1 || (_items != null && value > _items.Length - 1))
 					throw new ArgumentOutOfRangeException();
 				if (_selectedIndex != value)
 				{
@@ -119,7 +119,7 @@ namespace Janus.Windows.Schedule.EditControls
 			{
 				if (value == null)
 				{
-					_selectedIndex = -1;
+					SelectedIndex = -1;
 				}
 				else
 				{
@@ -131,7 +131,7 @@ namespace Janus.Windows.Schedule.EditControls
 							// previous index is kept and SelectedIndexChanged is not raised.
 							if (JNSAD.a(_items[i], value, null) == 0)
 							{
-								_selectedIndex = i;
+								SelectedIndex = i;
 								break;
 							}
 						}
@@ -221,7 +221,7 @@ namespace Janus.Windows.Schedule.EditControls
 		protected override void OnMouseDown(MouseEventArgs e)
 		{
 			base.OnMouseDown(e);
-			if (e.Button == MouseButtons.Left)
+			if (e.Button == MouseButtons.Left && !_readOnly)
 			{
 				// Focus moves to the next control before the menu opens, so this box never keeps
 				// the focus itself.
