@@ -408,8 +408,8 @@ namespace Janus.Windows.Schedule
             if (image != null)
             {
                 graphics.DrawImageUnscaled(image, imageBounds);
+                textBounds.Width -= imageBounds.Left + image.Width + 5 - textBounds.X;
                 textBounds.X = imageBounds.Left + image.Width + 5;
-                textBounds.Width -= imageBounds.Left + image.Width + 5;
             }
             // Empty text, a null brush or no remaining width skips drawing.
             if (text != null && text.Length > 0 && brush != null && textBounds.Width > 0)
