@@ -433,6 +433,8 @@ namespace Janus.Windows.Schedule
 				m_Timer.Stop();
 				m_ptLocation = screenLocation;
 				Create();
+				if (m_bCapture)
+					DrawInk(m_ptLocation);
 			}
 			else
 			{
@@ -466,10 +468,6 @@ namespace Janus.Windows.Schedule
 				try
 				{
 					m_timerFade.Stop();
-					// The fade timer is disposed here and not recreated, so any later fade start
-					// needs a live timer.
-					m_timerFade.Dispose();
-					m_timerFade = null;
 				}
 				catch{}
 			}
