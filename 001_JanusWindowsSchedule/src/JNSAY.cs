@@ -144,8 +144,10 @@ namespace Janus.Windows.Schedule
 		{
 			if (Visible)
 				JNSAD.b(this, true);
-			m_tmUpdate.Dispose();
-			m_tmUpdate	= null;
+			Timer tm = (Timer)sender;
+			tm.Dispose();
+			if (m_tmUpdate == tm)
+				m_tmUpdate	= null;
 		}
 	}
 }
