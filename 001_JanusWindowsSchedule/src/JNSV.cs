@@ -123,7 +123,7 @@ set
 		{
 			get 
 			{	DateTime dt = new DateTime(_year, _month, 1);
-				return dt.ToString("MMMM y", System.Windows.Forms.Application.CurrentCulture) ;
+				return dt.ToString("MMMM yyyy", System.Windows.Forms.Application.CurrentCulture) ;
 	}
 	}
 		/// <summary>
