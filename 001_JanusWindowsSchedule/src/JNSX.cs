@@ -363,11 +363,11 @@ namespace Janus.Windows.Schedule
 		/// <param name="Month"></param>
 		internal void _DisplayMonth (DateTime Month)
 		{
-			// Keeps the whole seven-row window inside the limits: the check is against the current
-			// month six rows below the first and three rows above it.
+			// Keeps the whole seven-row window inside the limits: the check is against the month
+			// six rows below the first and against the first month itself.
 			if (_displayMonth != Month
 				&& Month.AddMonths(6) <= _maxDate
-				&& Month.AddMonths(3) >= _minDate) 
+				&& Month >= _minDate) 
 			{
 				_displayMonth = Month;
 				this.Invalidate () ;
