@@ -260,6 +260,8 @@ namespace Janus.Windows.Schedule
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
 
                         case RecurrenceType.Monthly:
+                            if (result.Day > pattern.DayOfMonth)
+                                result = result.AddMonths(pattern.Interval);
                             for (int o = 1; o < pattern.Occurrences; o++)
                             {
                                 result = result.AddMonths(pattern.Interval);
@@ -272,12 +274,20 @@ namespace Janus.Windows.Schedule
                             else
                                 return new DateTime(result.Year, result.Month, pattern.DayOfMonth);
                         case RecurrenceType.YearNth:
-                            // Multiplies by Occurrences rather than Occurrences-1, unlike the
-                            // MontNth branch above.
-                            result = new DateTime(result.Year, result.Month, 1).AddYears(pattern.Occurrences * pattern.Interval);
+                            // As in the MontNth branch above, counting starts one interval later
+                            // when that year's occurrence falls before the start.
+                            result = new DateTime(result.Year, pattern.MonthOfYear, 1);
+                            if (JNSAD.a(result, pattern.DayOfWeek,
+                                pattern.OccurrenceInMonth, firstDayOfWeek) >= pattern.PatternStartDate)
+                                result = result.AddYears((pattern.Occurrences - 1) * pattern.Interval);
+                            else
+                                result = result.AddYears(pattern.Occurrences * pattern.Interval);
                             return JNSAD.a(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
                         case RecurrenceType.Yearly:
+                            if (result.Month > pattern.MonthOfYear ||
+                                (result.Month == pattern.MonthOfYear && result.Day > pattern.DayOfMonth))
+                                result = result.AddYears(pattern.Interval);
                             for (int o = 1; o < pattern.Occurrences; o++)
                             {
                                 result = result.AddYears(pattern.Interval);
@@ -297,14 +307,14 @@ namespace Janus.Windows.Schedule
                             // is 6 when the start falls on the first day of the week.
                             int addVal=6;
                             if (dp < fd)
-                                addVal = 7 - (7 - (fd - dp));
+                                addVal = fd - dp - 1;
                             else if (dp > fd)
-                                addVal = 7 - dp;
+                                addVal = 6 - (dp - fd);
                             
                             int val = dp;
 
-                            // Counts matching weekdays in the start's own week. val is passed
-                            // straight to GetDay and is not wrapped.
+                            // Counts matching weekdays in the start's own week. val wraps back
+                            // to Sunday after Saturday.
                             for (int i = 0; i <= addVal; i++)
                             {
                                 if ((pattern.DayOfWeek & JNSAD.a((DayOfWeek)val)) != 0)
@@ -314,7 +324,7 @@ namespace Janus.Windows.Schedule
                                         return result.AddDays(i);
                                 }
                                 val++;
-                                if (dp > 6) dp = 0;
+                                if (val > 6) val = 0;
                             }
                             DateTime tempDate = result;
                             // Further weeks are visited through GetWeekStart, which already skips
@@ -632,13 +642,13 @@ namespace Janus.Windows.Schedule
         }
         internal bool InMonthlyRecurrenceRange(DateTime tempDate, DateTime patternEndDate)
         {
-            // Also accepts the last day of a short month, 28 or 29 days long, when DayOfMonth is
+            // Also accepts the last day of a month shorter than DayOfMonth, when DayOfMonth is
             // past 28.
             if (tempDate >= pattern.PatternStartDate && tempDate <= patternEndDate)
                 if (tempDate.Day == pattern.DayOfMonth ||
                     (pattern.DayOfMonth > 28 &&
                     DateTime.DaysInMonth(tempDate.Year, tempDate.Month) == tempDate.Day
-                    && DateTime.DaysInMonth(tempDate.Year,tempDate.Month)<=29)
+                    && DateTime.DaysInMonth(tempDate.Year,tempDate.Month)<pattern.DayOfMonth)
                     )
                 {
                     DateTime firstDate = pattern.PatternStartDate;
