@@ -793,7 +793,7 @@ namespace Janus.Windows.Schedule
 					fs = FontStyle.Bold;
 			}
 			else 
-				fs = FontStyle.Regular;
+				fs |= FontStyle.Regular;
 
             // The previous cached font is disposed before it is replaced.
             if (dayViewFont != null)
