@@ -431,8 +431,21 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					// This relies on imgMatrix having been built already, since it is not created
-					// here.
+					// The image matrix is built here when no earlier paint has created it.
+					if (this.imgMatrix == null)
+					{
+						Bitmap img = ScheduleResources.Bitmap(typeof(Schedule),
+							"Janus.Windows.Schedule.Build.Form1.bmp");
+
+						Bitmap imgMask = ScheduleResources.Bitmap(typeof(Schedule),
+							"Janus.Windows.Schedule.Build.Form1Mask.bmp");
+						if (img != null)
+							img.MakeTransparent(Color.Magenta);
+						if (imgMask != null)
+							imgMask.MakeTransparent(Color.Magenta);
+
+						this.imgMatrix = new ImageMatrix(img, imgMask, this.IsWindowsXPSupported);
+					}
 					gridPen = this.imgMatrix.ToGradientPen();
 				}
 				StringFormat strFormat = new StringFormat();
