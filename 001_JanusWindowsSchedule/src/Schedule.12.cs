@@ -901,7 +901,7 @@ namespace Janus.Windows.Schedule
 			// start an appointment.
 			if (char.IsLetterOrDigit(key))
 				return true;
-			if (char.IsWhiteSpace(key))
+			if (char.IsWhiteSpace(key) && !char.IsControl(key))
 				return true;
 			if (char.IsPunctuation(key))
 				return true;
