@@ -1207,6 +1207,7 @@ namespace Janus.Windows.Schedule
                     object obj = draggedAppointment.Owner;
                     foreach(ScheduleAppointment app in ss)
                     {
+                        object lastOwner = app.customObject;
                         app.customObject = abh.Value;
                         DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, obj);
                         OnDroppingAppointment(args);
@@ -1216,7 +1217,9 @@ namespace Janus.Windows.Schedule
                             // is only written back when abh contains the new owner.
                             if(app.DataRow != null)
                             {
-                                app.Owner = obj;
+                                // Restored first, so that setting Owner is a change that reaches the data.
+                                app.customObject = lastOwner;
+                                app.Owner = abh.Value;
                                 if (abh.Contains(app.Owner))
                                 {
                                     appointmentsLayoutDirty = true;
