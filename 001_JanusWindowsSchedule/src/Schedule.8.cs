@@ -433,6 +433,7 @@ namespace Janus.Windows.Schedule
             // Each call builds a new root holding the settings under DesignTimeStandardLayoutKey
             // together with the current DataMember and DataSource.
             ScheduleLayout root = new ScheduleLayout();
+            root.PersistenceMode = persistenceSettings;
             JanusLayoutWriter schedulerLayoutWriter = new JanusLayoutWriter();
             this.Layout(schedulerLayoutWriter, root.PersistenceMode);
             JanusLayoutWriter.StoreInLayout(Schedule.DesignTimeStandardLayoutKey, schedulerLayoutWriter, root);
