@@ -166,8 +166,9 @@ namespace Janus.Windows.Schedule
             owner.index = index;
 
             // This goes through List rather than InnerList, so OnInsertComplete raises the change.
-            // The indexes of owners after the insertion point are not renumbered here.
+            // The indexes of owners after the insertion point are renumbered afterwards.
             this.List.Insert(index, owner);
+            this.UpdateIndexes();
         }
 
         /// <summary>
