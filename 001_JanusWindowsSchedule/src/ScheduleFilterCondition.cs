@@ -817,7 +817,7 @@ namespace Janus.Windows.Schedule
 
             if (conditions.Count == 0)
             {
-                return execute;
+                return negation ? !execute : execute;
             }
 
             // When this condition has no schedule or field, its own test always returns true and
