@@ -81,8 +81,11 @@ namespace Janus.Windows.Schedule
                 // Rejects null, and rejects a new value that already has an owner or parent.
                 // Assigning the same instance is allowed.
                 ValidateConditionForCollectionValueChange(m_conditions[index], value);
+                ValidateConditionForAdd(value);
 
+                ValidateConditionForRemove(m_conditions[index]);
                 m_conditions[index] = value;
+                ValidateConditionForAdded(index, value);
             }
         }
         /// <summary>
