@@ -43,6 +43,7 @@ namespace Janus.Windows.Schedule
 		private AlphaMode foreColorAlphaMode = AlphaMode.Empty;
 		internal string styleName = "";
 		private float fontScale = 1f;
+		private float appliedFontScale = 1f;
 		private bool notifyEnabled = true;
 		internal Calendar calendar = null;
 		#endregion
@@ -383,6 +384,7 @@ namespace Janus.Windows.Schedule
 			} 
 			this.foreColor = baseStyle.foreColor;
 			this.fontScale = baseStyle.fontScale;
+			this.appliedFontScale = baseStyle.appliedFontScale;
 			blend = baseStyle.blend;
 			blendGradient = baseStyle.blendGradient;
 			this.backColorGradient = baseStyle.BackColorGradient;
@@ -458,6 +460,7 @@ namespace Janus.Windows.Schedule
 			scheduleFormatStyle.foreColorAlphaMode = this.foreColorAlphaMode;
 			scheduleFormatStyle.foreColor = this.foreColor;
 			scheduleFormatStyle.fontScale = this.fontScale;
+			scheduleFormatStyle.appliedFontScale = this.appliedFontScale;
 			scheduleFormatStyle.blend = this.blend;
 			scheduleFormatStyle.blendGradient = this.blendGradient;
 			scheduleFormatStyle.backColorGradient = this.BackColorGradient;
@@ -551,6 +554,7 @@ namespace Janus.Windows.Schedule
 			if (newStyle.font != null) 
 			{
 				scheduleFormatStyle.font = newStyle.font;
+				scheduleFormatStyle.appliedFontScale = newStyle.appliedFontScale;
 			} 
 			else 
 			{
@@ -637,6 +641,7 @@ namespace Janus.Windows.Schedule
 			if (newStyle.font != null) 
 			{
 				scheduleFormatStyle.font = newStyle.font;
+				scheduleFormatStyle.appliedFontScale = newStyle.appliedFontScale;
 			} 
 			else 
 			{
@@ -835,6 +840,7 @@ namespace Janus.Windows.Schedule
 				if (value != this.font) 
 				{
 					this.font = value;
+					this.appliedFontScale = 1f;
 					this.NotifyChanged();
 				} 
 			}
@@ -842,16 +848,17 @@ namespace Janus.Windows.Schedule
 
 		private void ScaleFont(Font baseFont)
 		{
-			if (fontScale == 1f)
+			if (fontScale == appliedFontScale)
 			{
                 // se non c'è lo scaling metto 
                 // il font così com'è.
                 font = baseFont;
                 return;
             }
-            // The new font keeps only the family and the scaled size. Style flags such as bold are
-            // not carried over, and the previous font is not disposed.
-            font = new Font(baseFont.FontFamily, baseFont.Size * fontScale);
+            // The new font keeps the family, style and unit, and its size carries the current
+            // scale in place of the one already applied. The previous font is not disposed.
+            font = new Font(baseFont.FontFamily, baseFont.Size / appliedFontScale * fontScale, baseFont.Style, baseFont.Unit);
+            appliedFontScale = fontScale;
 		}
 
 		internal Font GetFont(Font defaultFont)
@@ -870,10 +877,12 @@ namespace Janus.Windows.Schedule
 					return defaultFont;
 				} 
 				this.font = (Font) defaultFont.Clone();
+				this.appliedFontScale = 1f;
 				this.UpdateFontStyle();
 				return this.font;
 			} 
 			this.font = (Font) defaultFont.Clone();
+			this.appliedFontScale = 1f;
 			this.UpdateFontStyle();
 			return this.font;			
 		}
@@ -956,18 +965,18 @@ namespace Janus.Windows.Schedule
 				{
 					fontStyle |= FontStyle.Underline;
 				} 
-				// The scale is applied to the current size each time this runs, so repeated calls
-				// with a scale other than 1 keep compounding it. For example, 10pt at scale 1.5
-				// becomes 15pt, then 22.5pt.
-				if (this.fontScale != 1f) 
+				// The font already carries the scale it was last built with, so only the change
+				// from that scale is applied and repeated calls keep the same size.
+				if (this.fontScale != this.appliedFontScale) 
 				{
-					sizeInPoints *= this.fontScale;
+					sizeInPoints = sizeInPoints / this.appliedFontScale * this.fontScale;
 				} 
 				// The old font is disposed before it is replaced. A caller still holding the font
 				// returned earlier by GetFont will be holding a disposed object.
 				this.font.Dispose();
 				this.font = null;
 				this.font = new Font(name, sizeInPoints, fontStyle);
+				this.appliedFontScale = this.fontScale;
 			} 
 		}
 
