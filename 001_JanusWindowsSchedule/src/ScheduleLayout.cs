@@ -170,7 +170,7 @@ namespace Janus.Windows.Schedule
 			{
 				// Setting the value to false clears the control's current layout even when this
 				// layout is not the current one.
-				if (this._parentCollection != null)
+				if (this._parentCollection != null && this._parentCollection.GetOwnerControl() != null)
 				{
 					if (value == true)
 						this._parentCollection.GetOwnerControl().CurrentLayout = this;
@@ -337,9 +337,9 @@ namespace Janus.Windows.Schedule
                 if (this._isDirty)
                     return true;
 				ScheduleLayout full = this._schedule.GetLayout();
-                // The full merged layout of this instance is compared with itself, so the result
-                // depends only on this layout's own fields and its layout references.
-                return !Match(GetFullLayout());
+                // The full merged layout of this instance is compared with the control's current
+                // layout.
+                return !GetFullLayout().Match(full);
             }
             return false;
         }
@@ -735,7 +735,7 @@ namespace Janus.Windows.Schedule
             // if a layout was marked as current one, fill in the Schedule's CurrentLayout.
             foreach (ScheduleLayout currentLayout in this)
             {
-                if (currentLayout._isCurrentLayout)
+                if (currentLayout._isCurrentLayout && this.Schedule != null)
                     this.Schedule.CurrentLayout = currentLayout;
             }            
         }
