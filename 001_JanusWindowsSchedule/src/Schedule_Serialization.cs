@@ -90,8 +90,7 @@ namespace Janus.Windows.Schedule
 			bool donLoadOwners = true;
 			
 			// PersistenceMode.Layout restores every section. Any other mode restores only the
-			// sections whose flags are set. Owners have no flag check here, so they are rebuilt in
-			// every mode.
+			// sections whose flags are set, owners included.
 			if (currentPersistenceMode != PersistenceMode.Layout)
 			{
 				donLoadFields = ((currentPersistenceMode & PersistenceMode.Fields) != 0);
@@ -102,6 +101,7 @@ namespace Janus.Windows.Schedule
 				donLoadStoredFilter = ((currentPersistenceMode & PersistenceMode.StoredFilters) != 0);
 				donLoxDate = (currentPersistenceMode & PersistenceMode.Dates) != 0;
 				donLoadFilterCondition = (currentPersistenceMode & PersistenceMode.FilterCondition) != 0;
+				donLoadOwners = (currentPersistenceMode & PersistenceMode.Owners) != 0;
 			}
 			
 			if (donLoadFields)
