@@ -1424,6 +1424,9 @@ namespace Janus.Windows.Schedule
             // and clears the background brush, so calling it earlier would leave brushes built
             // from stale colours.
             this.OnControlColorChanged();
+            this.OnControlTextColorChanged();
+            this.OnHoverColorChanged();
+            this.OnBackgroundBrushColorChanged();
         }
 
 		void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
