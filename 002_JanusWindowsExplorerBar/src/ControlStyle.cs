@@ -64,6 +64,8 @@ namespace Janus.Windows.ExplorerBar
 			// Re-derives the 3D shades and drops cached brushes, because the fields above were
 			// assigned directly and bypassed the property setters.
 			this.ControlColorChanged();
+			this.ControlTextColorChanged();
+			this.InvalidateFlatHoverResources();
 		}
 		void Janus.Windows.Common.Layouts.IJanusXmlLayoutsSupport.Serialize(Janus.Windows.Common.Layouts.JanusLayoutWriter info)
 		{
@@ -205,9 +207,9 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		public void Reset()
 		{
-			// Reset sets Regular although the declared and serialized default is Light3D, so after
-			// Reset ShouldSerialize reports a change.
-			this.appearance = ScrollBarAppearance.Regular;
+			// Reset restores Light3D, the declared and serialized default, so after Reset
+			// ShouldSerialize reports no change.
+			this.ButtonAppearance = ScrollBarAppearance.Light3D;
 			this.hoverBlend = 0.667f;
 			this.hoverSelectedBlend = 0.5f;
 			this.ResetControlColor();
