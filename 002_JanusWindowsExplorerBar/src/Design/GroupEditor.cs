@@ -38,21 +38,23 @@ namespace Janus.Windows.ExplorerBar.Design
                     // afterwards is the same object that came in.
                     grout.ExplorerBar = (ExplorerBar)context.Instance;
 
+                    IComponentChangeService changeSvc =
+                           (IComponentChangeService)provider.GetService(typeof(IComponentChangeService));
+                    // Get the current component's property descriptor
+                    PropertyDescriptor desc = TypeDescriptor.GetProperties(this)["ExplorerBar"];
+                    if (changeSvc != null)
+                    {
+                        // Alert the design host that you're about to make changes
+                        changeSvc.OnComponentChanging(context.Instance, desc);
+                    }
+
                     // Display the UI editor dialog
                     this.edSvc.ShowDialog(grout);
 
                     // The change is reported after the dialog closes, so the designer can mark the
                     // form dirty and serialize the new groups.
-                    IComponentChangeService changeSvc =
-                           (IComponentChangeService)provider.GetService(typeof(IComponentChangeService));
                     if (changeSvc != null)
                     {
-                        // Get the current component's property descriptor
-                        PropertyDescriptor desc = TypeDescriptor.GetProperties(this)["ExplorerBar"];
-
-                        // Alert the design host that you're about to make changes
-                        changeSvc.OnComponentChanging(context.Instance, desc);
-
                         // Notify the design host that the Groups collection has changed
                         changeSvc.OnComponentChanged(context.Instance, desc, null, ((ExplorerBar)context.Instance).Groups);
                     }             
