@@ -80,7 +80,7 @@ namespace Janus.Windows.ExplorerBar
         {
             this.predefinedStyle = (PredefinedStyle)JanusLayoutReader.GetPropertyValue(info, "PredefinedStyle", typeof(PredefinedStyle), PredefinedStyle.None);
             this.alpha = (int)JanusLayoutReader.GetPropertyValue(info, "Alpha", typeof(int), -1);
-            this.backColor = (Color)JanusLayoutReader.GetPropertyValue(info, "BackColor", typeof(Color), this.DefaultBackColor);
+            this.backColor = (Color)JanusLayoutReader.GetPropertyValue(info, "BackColor", typeof(Color), Color.Empty);
             this.backColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(info, "BackColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
             // The fallback is the current field value, so a missing entry keeps whatever Reset
             // set. The other colour entries fall back to their defaults.
@@ -99,7 +99,7 @@ namespace Janus.Windows.ExplorerBar
             this.fontSize = (float)JanusLayoutReader.GetPropertyValue(info, "FontSize", typeof(float), 0f);
             this.fontStrikeout = (TriState)JanusLayoutReader.GetPropertyValue(info, "FontStrikeout", typeof(TriState), TriState.Empty);
             this.fontUnderline = (TriState)JanusLayoutReader.GetPropertyValue(info, "FontUnderline", typeof(TriState), TriState.Empty);
-            this.foreColor = (Color)JanusLayoutReader.GetPropertyValue(info, "ForeColor", typeof(Color), this.DefaultForeColor);
+            this.foreColor = (Color)JanusLayoutReader.GetPropertyValue(info, "ForeColor", typeof(Color), Color.Empty);
             this.foreColorAlphaMode = (AlphaMode)JanusLayoutReader.GetPropertyValue(info, "ForeColorAlphaMode", typeof(AlphaMode), AlphaMode.Empty);
             this.foregroundThemeStyle = (ForegroundThemeStyle)JanusLayoutReader.GetPropertyValue(info, "ForegroundThemeStyle", typeof(ForegroundThemeStyle), this.DefaultForegroundThemeStyle);
         }
@@ -162,12 +162,11 @@ namespace Janus.Windows.ExplorerBar
 
         internal ExplorerBarFormatStyle(PredefinedStyle predefinedStyle)
         {
-            // Reset runs before predefinedStyle is set here. The defaults that depend on the
-            // predefined style (bold, theme styles, visual style colours) are therefore computed
-            // for the previous value. The other constructor sets predefinedStyle before calling
-            // Reset.
-            Reset();
+            // predefinedStyle is set before Reset runs, so the defaults that depend on the
+            // predefined style (bold, theme styles, visual style colours) are computed for this
+            // value. The other constructor also sets predefinedStyle before calling Reset.
             this.predefinedStyle = predefinedStyle;
+            Reset();
         }
 
         internal ExplorerBarFormatStyle(IExplorerBarOwner owner, PredefinedStyle predefinedStyle)
@@ -218,8 +217,8 @@ namespace Janus.Windows.ExplorerBar
             alpha = -1;
             backgroundThemeStyle = DefaultBackgroundThemeStyle;
             foregroundThemeStyle = DefaultForegroundThemeStyle;
-            // Reset always applies VisualStyle.Default, whatever visualStyle was before.
-            ApplyVisualStyle(VisualStyle.Default);
+            // Reset applies the style's current visualStyle again.
+            ApplyVisualStyle(visualStyle);
         }
 
         /// <summary>
@@ -228,9 +227,12 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         public bool ShouldSerialize()
         {
-            // Mirrors Serialize, but the font name and size are not checked here. A style with
-            // only those values set returns false.
+            // Mirrors Serialize, including the font name and size.
             if (backgroundGradientMode != BackgroundGradientMode.Empty)
+                return true;
+            if (fontName != "")
+                return true;
+            if (fontSize != 0)
                 return true;
             if (backColorGradientAlphaMode != AlphaMode.Empty)
                 return true;
@@ -394,9 +396,9 @@ namespace Janus.Windows.ExplorerBar
             if (other.owner != null)
             {
                 style.owner = other.owner;
-                // This line clears notifyOwner on this instance and not on the result. The copy
-                // made by the constructor already has notifyOwner false.
-                notifyOwner = false;
+                // This line clears notifyOwner on the result. The copy made by the constructor
+                // already has notifyOwner false.
+                style.notifyOwner = false;
             }
             // This compares against Empty and not against other's own default theme style. A
             // predefined style's default theme style therefore still overrides this style's value.
@@ -864,11 +866,12 @@ namespace Janus.Windows.ExplorerBar
             }
             set
             {
-                // Unlike the bold and italic setters, this does not rebuild a font that is already
-                // built. A cached font keeps the old face name until it is rebuilt.
+                // Like the bold and italic setters, this rebuilds a font that is already built.
                 if (value != fontName)
                 {
                     fontName = value;
+                    if (font != null)
+                        RebuildFont();
                     OnStyleChanged();
                 }
             }
@@ -891,6 +894,8 @@ namespace Janus.Windows.ExplorerBar
                 if (value != fontSize)
                 {
                     fontSize = value;
+                    if (font != null)
+                        RebuildFont();
                     OnStyleChanged();
                 }
             }
@@ -977,7 +982,7 @@ namespace Janus.Windows.ExplorerBar
                 brush = this.CreateGradientBrush(first, second, bounds, this.BackgroundGradientMode);
             }
             else if (this.EffectiveBlend != 0f && !BackColor.IsEmpty)
-                brush = new SolidBrush(this.GetBlendedColor(BackColor, BlendColor, this.EffectiveBlend, alpha, backColorAlphaMode));
+                brush = new SolidBrush(this.GetBlendedColor(BlendColor, BackColor, this.EffectiveBlend, alpha, backColorAlphaMode));
             else if (BackColor.IsEmpty)
                 brush = new SolidBrush(Color.Empty);
             else
