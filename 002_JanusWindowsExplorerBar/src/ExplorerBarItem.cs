@@ -114,6 +114,10 @@ namespace Janus.Windows.ExplorerBar
             {
                 info.AddValue("ImageFocusIndex", _imageIndex);
             }
+            if (_imageSelectedIndex != -1)
+            {
+                info.AddValue("SelectedImageIndex", _imageSelectedIndex);
+            }
             if (_itemType != ItemType.LinkButton)
             {
                 info.AddValue("ItemType", _itemType);
@@ -201,6 +205,7 @@ namespace Janus.Windows.ExplorerBar
             _imageDisabledIndex = (int)JanusLayoutReader.GetPropertyValue(info, "ImageSelectedIndex", typeof(int), -1);
             _imageFocusIndex = (int)JanusLayoutReader.GetPropertyValue(info, "ImageDisabledIndex", typeof(int), -1);
             _imageIndex = (int)JanusLayoutReader.GetPropertyValue(info, "ImageFocusIndex", typeof(int), -1);
+            _imageSelectedIndex = (int)JanusLayoutReader.GetPropertyValue(info, "SelectedImageIndex", typeof(int), -1);
             _itemType = (ItemType)JanusLayoutReader.GetPropertyValue(info, "ItemType", typeof(ItemType), Janus.Windows.ExplorerBar.ItemType.LinkButton);
             _wordWrap = (bool)JanusLayoutReader.GetPropertyValue(info, "WordWrap", typeof(bool), true);
             // The format style is reset before being filled from the layout, so a style absent
