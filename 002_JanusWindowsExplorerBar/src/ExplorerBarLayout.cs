@@ -388,10 +388,10 @@ namespace Janus.Windows.ExplorerBar
                     return true;
                 }
                 else {
-                    this.explorerBar.GetLayout();
+                    ExplorerBarLayout controlLayout = this.explorerBar.GetLayout();
                     // Compares the layout string with the resolved layout. Any layout references
                     // on either side count as a difference.
-                    dirty = (this.HasSameLayout(this.GetResolvedLayout()) == false);
+                    dirty = (controlLayout.HasSameLayout(this.GetResolvedLayout()) == false);
                     return dirty;
                 }
             }
