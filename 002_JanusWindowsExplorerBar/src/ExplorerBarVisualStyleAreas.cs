@@ -39,6 +39,9 @@ namespace Janus.Windows.ExplorerBar
             // an area left at Default round-trips.
             this._background = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "BackgroundStyle", typeof(VisualStyle), VisualStyle.Default);
             this._border = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "BorderStyle", typeof(VisualStyle), VisualStyle.Default);
+            this._itemHover = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "ItemHoverStyle", typeof(VisualStyle), VisualStyle.Default);
+            this._selectedItem = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "ItemSelectedStyle", typeof(VisualStyle), VisualStyle.Default);
+            // The group header and items areas keep the keys saved layouts hold them under.
             this._groupHeader = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "SelectedItemStyle", typeof(VisualStyle), VisualStyle.Default);
             this._items = (VisualStyle)JanusLayoutReader.GetPropertyValue(info, "HoverItemStyle", typeof(VisualStyle), VisualStyle.Default);
         }
@@ -49,6 +52,10 @@ namespace Janus.Windows.ExplorerBar
                 info.AddValue("BackgroundStyle", this._background);
             if (this._border != VisualStyle.Default)
                 info.AddValue("BorderStyle", this._border);
+            if (this._itemHover != VisualStyle.Default)
+                info.AddValue("ItemHoverStyle", this._itemHover);
+            if (this._selectedItem != VisualStyle.Default)
+                info.AddValue("ItemSelectedStyle", this._selectedItem);
             if (this._groupHeader != VisualStyle.Default)
                 info.AddValue("SelectedItemStyle", this._groupHeader);
             if (this._items != VisualStyle.Default)
@@ -63,7 +70,7 @@ namespace Janus.Windows.ExplorerBar
         /// </summary>
         internal bool IsStyled()
         {
-            if (this._background != VisualStyle.Default || this._border != VisualStyle.Default || this._groupHeader != VisualStyle.Default || this._items != VisualStyle.Default) 
+            if (this._background != VisualStyle.Default || this._border != VisualStyle.Default || this._itemHover != VisualStyle.Default || this._selectedItem != VisualStyle.Default || this._groupHeader != VisualStyle.Default || this._items != VisualStyle.Default) 
                 return true;
             
             return false;
