@@ -321,7 +321,7 @@ namespace Janus.Windows.ExplorerBar
         {
             // visualStyle is dereferenced for every style other than None, so it must not be null
             // then.
-            if (visualStyle == null && borderStyle == BorderStyle.None)
+            if (borderStyle == BorderStyle.None)
                 return rectangle;
 
             Pen pen = null;
