@@ -59,11 +59,15 @@ namespace Janus.Windows.ExplorerBar
 		[DllImport("UXTHEME.DLL", ExactSpelling=true, CharSet=CharSet.Unicode)]
 		public static extern IntPtr	OpenThemeData(IntPtr hWnd, String classList);		// Opens a theme & returns a "hTheme"
 		/// <summary>
-		/// The native call takes the handle by value, so the ref here passes a pointer to it
-		/// instead.
+		/// The native call takes the handle by value, so the ref here is passed on to it as
+		/// the handle's value.
 		/// </summary>
-		[DllImport("UXTHEME.DLL")]
-		public static extern IntPtr CloseThemeData(ref IntPtr hTheme);		// Closes the passed-in theme.
+		public static IntPtr CloseThemeData(ref IntPtr hTheme)		// Closes the passed-in theme.
+		{
+			return CloseThemeDataNative(hTheme);
+		}
+		[DllImport("UXTHEME.DLL", EntryPoint="CloseThemeData")]
+		private static extern IntPtr CloseThemeDataNative(IntPtr hTheme);
 		[DllImport("UXTHEME.DLL")]				// Draw a part of the themed element (defined in themes.h).
 		public static extern IntPtr DrawThemeBackground(IntPtr hTheme, IntPtr hdc, int partId, int stateId, RC pRect, RC pClipRect);
 		[DllImport("UXTHEME.DLL", CharSet=CharSet.Unicode)]			// Draws theme-defined text.
