@@ -200,7 +200,7 @@ namespace Janus.Windows.ButtonBar
             }
             // Hot items shift another 1px, so a selected hot item's image ends up 2px from its
             // resting place.
-            if (imageEnabled && drawHot && showToolTips)
+            if (imageEnabled && drawHot)
             {
                 imageRect.Offset(1, 1);
                 JNSN.a(graphics, item.Icon, image, imageRect);
