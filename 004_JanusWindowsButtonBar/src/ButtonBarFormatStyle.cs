@@ -70,8 +70,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		/// <summary>
-		/// Every entry missing from the layout falls back to its empty value, except
-		/// BackColorGradient, which keeps the value this instance already holds.
+		/// Every entry missing from the layout falls back to its empty value.
 		/// </summary>
 		void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
 		{
@@ -96,7 +95,7 @@ namespace Janus.Windows.ButtonBar
 					info,
 					"BackColorGradient",
 					typeof(Color),
-					backColorGradient);
+					Color.Empty);
 
 		    backColorGradientAlphaMode =
 		        (AlphaMode)
@@ -412,9 +411,9 @@ namespace Janus.Windows.ButtonBar
 			if (style.owner != null)
 			{
 				formatStyle.owner = style.owner;
-				// After merging with a style that has an owner, this instance no longer repaints
-				// or relayouts the control when its properties change.
-				this.notifyOwner = false;
+				// After merging with a style that has an owner, the merged style does not repaint
+				// or relayout the control when its properties change.
+				formatStyle.notifyOwner = false;
 			}
 
 			// A whole font in the other style wins over its individual font attributes. It is
@@ -910,6 +909,8 @@ namespace Janus.Windows.ButtonBar
 				if (value != this.fontFaceName)
 				{
 					this.fontFaceName = value;
+					if (this.font != null)
+						this.UpdateFont();
 
 					RefreshLayout();
 				}
@@ -942,6 +943,8 @@ namespace Janus.Windows.ButtonBar
 				if (value != this.fontPointSize)
 				{
 					this.fontPointSize = value;
+					if (this.font != null)
+						this.UpdateFont();
 					this.RefreshLayout();
 				}
 			}
@@ -1065,7 +1068,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				else
 				{
-					brush = new System.Drawing.SolidBrush(this.BlendColors((Color)this.BackColor, this.EffectiveBlendColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
+					brush = new System.Drawing.SolidBrush(this.BlendColors(this.EffectiveBlendColor, (Color)this.BackColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
 				}
 			}
 
