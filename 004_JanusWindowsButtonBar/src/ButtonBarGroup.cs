@@ -72,7 +72,7 @@ namespace Janus.Windows.ButtonBar
 		void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
 		{
 			this.backgroundImage = (Image)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎ"), typeof(Image), null);
-			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), typeof(ImageDrawMode), ImageDrawMode.Stretched);
+			this.backgroundImageDrawMode = (ImageDrawMode)JanusLayoutReader.GetPropertyValue(info, global::b.a("ᒫᓊᓌᓔᓐᓛᓘᓞᓗᓍᒲᓖᓊᓐᓎᒭᓛᓊᓠᒶᓘᓍᓎ"), typeof(ImageDrawMode), ImageDrawMode.None);
 			// Container is set through its property, so the owning collection is told when the
 			// value actually changes. Most other values here are written straight to their fields
 			// and raise no refresh or change notification.
@@ -185,7 +185,7 @@ namespace Janus.Windows.ButtonBar
 			// Deserialize read an entry without a type name back as a string.
 			if (this.tag != null)
 			{
-				if (this.tag.GetType() != typeof(string))
+				if (this.tag.GetType().IsEnum)
 					info.AddValue(global::b.a("ᒽᓊᓐᒽᓢᓙᓎᒷᓊᓖᓎ"), this.tag.GetType().FullName);
 				if (this.tag.GetType().IsEnum)
 				{
