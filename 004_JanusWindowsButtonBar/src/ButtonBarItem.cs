@@ -813,7 +813,7 @@ namespace Janus.Windows.ButtonBar
 			// a string.
 			if (Tag != null) 
 			{
-				if (Tag.GetType() != typeof (string))
+				if (Tag.GetType().IsEnum)
 				{
 					info.AddValue("ValueTypeName", Tag.GetType().FullName);
 				}
