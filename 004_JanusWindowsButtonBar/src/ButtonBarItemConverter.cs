@@ -29,7 +29,7 @@ namespace Janus.Windows.ButtonBar
 			if (destinationType == typeof(InstanceDescriptor))
 				return true;
 			else
-				return base.CanConvertTo(destinationType);
+				return base.CanConvertTo(context, destinationType);
 		}
 
 		/// <summary>
