@@ -38,15 +38,18 @@ namespace Janus.Windows.ButtonBar.Design
 					GroupsDesigner designer=new GroupsDesigner();
 					// The instance being edited must be a ButtonBar, or this cast throws.
 					designer.ButtonBar=(ButtonBar)context.Instance;					
-					editorService.ShowDialog(designer);
 					// Update the Component
 					IComponentChangeService componentChangeService = (IComponentChangeService)provider.GetService(typeof(IComponentChangeService));
+					// The descriptor is looked up on the ButtonBar being edited.
+					// The host still receives the instance that changed.
+					PropertyDescriptor propDesc = TypeDescriptor.GetProperties(context.Instance)["Groups"];
 					if (componentChangeService != null) 
 					{
-						// The descriptor is looked up on the editor, not the ButtonBar, so it may
-						// be null. The host still receives the instance that changed.
-						PropertyDescriptor propDesc = TypeDescriptor.GetProperties(this)["Groups"];
 						componentChangeService.OnComponentChanging(context.Instance, propDesc);
+					}
+					editorService.ShowDialog(designer);
+					if (componentChangeService != null) 
+					{
 						componentChangeService.OnComponentChanged(context.Instance, propDesc, null, ((ButtonBar)context.Instance).Groups);					
 					}
 				}
