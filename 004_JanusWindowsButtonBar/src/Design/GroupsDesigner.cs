@@ -1071,10 +1071,7 @@ namespace Janus.Windows.ButtonBar.Design
 				return;
 			}
 
-			if (cbLayouts.SelectedValue != null)
-			{
-				CopyTreeToButtonBar();
-			}
+			CopyTreeToButtonBar();
 
 			if (_buttonBar.CurrentLayout != (ButtonBarLayout)cbLayouts.SelectedValue)
 			{
