@@ -149,7 +149,7 @@ namespace Janus.Windows.ButtonBar.Design
       this.deleteButton.Name = "newFolderButton";
       this.deleteButton.Size = new Size(124, 24);
       this.deleteButton.TabIndex = 26;
-      this.deleteButton.Text = "NewFolder";
+      this.deleteButton.Text = "Delete Layout";
       this.deleteButton.TextAlign = ContentAlignment.MiddleLeft;
       this.deleteButton.Click += new EventHandler(this.DeleteButton_Click);
       this.saveCurrentButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
