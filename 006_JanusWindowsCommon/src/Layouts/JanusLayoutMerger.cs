@@ -380,8 +380,8 @@ namespace Janus.Windows.Common.Layouts
 						}
 						else if (parentNodeChild.InnerXml != childChildNode.InnerXml)
 						{
-							// A keyed member that changed is diffed further; an unkeyed one is
-							// written as a shallow copy, attributes only, without its children.
+							// A changed member is diffed further, keyed or not, so its changed
+							// children reach the increment.
 							if (key != null)
 							{
 								XmlNode newChildNode = CreateIXmlNode (parentNodeChild, childChildNode, newNode.OwnerDocument, true);
@@ -392,8 +392,11 @@ namespace Janus.Windows.Common.Layouts
 							}
 							else
 							{
-								XmlNode changedNode = newNode.OwnerDocument.ImportNode(childChildNode, false);
-								newNode.AppendChild(changedNode);
+								XmlNode changedNode = CreateIXmlNode (parentNodeChild, childChildNode, newNode.OwnerDocument, true);
+								if (changedNode != null)
+								{
+									newNode.AppendChild(changedNode);
+								}
 							}
 						}
 						else if (key != null)
