@@ -258,6 +258,10 @@ namespace Janus.Windows.Common.Layouts
             }
             if (destinationType == typeof(System.Drawing.Icon))
             {
+                if (this.innerNode.FirstChild == null)
+                {
+                    return null;
+                }
                 return GetIcon(this.innerNode.FirstChild.Value);
             }
 
