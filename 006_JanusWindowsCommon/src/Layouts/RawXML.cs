@@ -43,7 +43,7 @@ namespace Janus.Windows.Common.Layouts
 		/// </summary>
 		public override bool Equals(object obj)
 		{
-			return ((RawXML)obj).xml == this.xml;
+			return obj is RawXML && ((RawXML)obj).xml == this.xml;
 		}
 		
 		#endregion
