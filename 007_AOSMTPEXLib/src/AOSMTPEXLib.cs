@@ -72,9 +72,9 @@ namespace AOSMTPEXLib
 		    {
 			    int nIndex = -1;
 			    // The list exists only between the first add and the release after the last
-			    // remove, so this relies on an earlier add. The count is read before removal, and
-			    // the last-helper check below depends on that.
-			    int nCount = m_aEventSinkHelpers.Count;
+			    // remove; without it the count is 0 and nothing changes. The count is read before
+			    // removal, and the last-helper check below depends on that.
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -658,8 +658,8 @@ namespace AOSMTPEXLib
 
 		/// <summary>
 		/// Removes the first helper whose OnSent delegate equals the one given. An unknown or null
-		/// delegate changes nothing. This relies on an earlier add, since the list exists only
-		/// while subscribed.
+		/// delegate changes nothing. With nothing subscribed there is no list, and nothing changes
+		/// either.
 		/// </summary>
 		public void remove_OnSent(_IFastSenderEvents_OnSentEventHandler OnSentDelegate)
 		{
@@ -667,7 +667,7 @@ namespace AOSMTPEXLib
 		    {
 			    int nIndex = -1;
 			    // Read before removal: a count of 1 means this removal empties the list.
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
