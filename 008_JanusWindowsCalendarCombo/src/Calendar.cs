@@ -2444,7 +2444,7 @@ namespace Janus.Windows.CalendarCombo
 
 					// last becomes the final day of the last shown month. If MaxDate falls before
 					// it, the grid is moved back so that it ends on MaxDate's month.
-					DateTime last = this.natFirstMonth.AddMonths(1);
+					DateTime last = this.natFirstMonth;
 
 					if(headersShape.Length>1)
 					{
