@@ -275,7 +275,7 @@ namespace Janus.Windows.CalendarCombo
 				case BackgroundGradientMode.Diagonal:
 					return new LinearGradientBrush(bounds, color, gradientColor, 45.0f);
 				case BackgroundGradientMode.DiagonalBackward:
-					return new LinearGradientBrush(bounds, color, gradientColor, 225.0f);
+					return new LinearGradientBrush(bounds, color, gradientColor, 135.0f);
 				case BackgroundGradientMode.Horizontal:
 					return new LinearGradientBrush(bounds, color, gradientColor, 0.0f);
 				case BackgroundGradientMode.Vertical:
