@@ -2636,12 +2636,13 @@ namespace Janus.Windows.CalendarCombo
 
 			set
 			{
-				// An empty string marks the date null directly; no change events are raised.
+				// An empty string marks the date null directly; no value change events are raised.
 				// Non-empty text tries the display format first, and a failure of the lenient
 				// parse propagates out of the setter.
 				if(value=="")
 				{
 					isNullDate=true;
+					UpdateTextBoxText();
 					Invalidate();
 				}
 				else
@@ -2766,7 +2767,11 @@ namespace Janus.Windows.CalendarCombo
 				return;
 			}
 		
-			DroppedDown=true;
+			droppedDown=true;
+			if(dropDownButton!=null)
+			{
+				dropDownButton.Pressed = true;
+			}
 			OnDropDown(EventArgs.Empty);
 			calendar.Drop(c,this, dropDownColumns , dropDownRows);
 			PaintHelper.ActivateDropDown(calendar,focus);
@@ -2997,7 +3002,7 @@ namespace Janus.Windows.CalendarCombo
 					IDataObject iob;
 					iob = Clipboard.GetDataObject();
 					bool isProcessed=false;
-					if(iob!=null)
+					if(iob!=null && !ReadOnly)
 					{
 						if(iob.GetDataPresent(typeof(DateTime)))
 						{
@@ -3027,7 +3032,8 @@ namespace Janus.Windows.CalendarCombo
 							Clipboard.SetDataObject(_OldClipboard);
 						}
 					return true;
-				// Cut copies like Ctrl+C and then clears the date through BindableValue.
+				// Cut copies like Ctrl+C and then, when editable and nullable, clears the date
+				// through BindableValue.
 				case Keys.Control|Keys.X:
 					if(this.BindableValue != DBNull.Value)
 					{
@@ -3035,7 +3041,8 @@ namespace Janus.Windows.CalendarCombo
 						_OldClipboard.SetData(typeof(System.DateTime),currentValue);
 						_OldClipboard.SetData(typeof(string),currentValue.ToString(GetFormatString(), Application.CurrentCulture));
 						Clipboard.SetDataObject(_OldClipboard);
-						BindableValue = DBNull.Value;
+						if(!ReadOnly && nullable)
+							BindableValue = DBNull.Value;
 					}
 					return true;
 			}
