@@ -38,6 +38,7 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		internal ICalendarStyleOwner owner;
 		private float fontScale = 1f;
+		private bool fontUnscaled;
 		private Color backColor;
 		private Color backColorGradient;
 		private BackgroundGradientMode gradientMode;
@@ -535,6 +536,7 @@ namespace Janus.Windows.CalendarCombo
 				else
 				{
 					font = (Font) f.Clone();
+					fontUnscaled = true;
 					UpdateFont();
 					return font;
 				}
@@ -542,6 +544,7 @@ namespace Janus.Windows.CalendarCombo
 			else
 			{
 				font = (Font) f.Clone();
+				fontUnscaled = true;
 				UpdateFont();
 				return font;
 			}
@@ -549,7 +552,7 @@ namespace Janus.Windows.CalendarCombo
 
 		/// <summary>
 		/// Rebuilds the cached font from its name and point size plus the TriState overrides, and
-		/// scales the size by fontScale. The old font is disposed, so references handed out earlier
+		/// scales the size by fontScale when the font was just cloned from an unscaled source. The old font is disposed, so references handed out earlier
 		/// must not be used afterwards.
 		/// </summary>
 		internal void UpdateFont()
@@ -594,8 +597,9 @@ namespace Janus.Windows.CalendarCombo
 				if (hasUnderline)
 					newStyle |= FontStyle.Underline;
 
-				if (fontScale != 1) 
+				if (fontScale != 1 && fontUnscaled) 
 					size = size * fontScale;
+				fontUnscaled = false;
 				// Name and size were read before this Dispose, because the disposed font cannot be
 				// read any more.
 				font.Dispose();
