@@ -395,6 +395,7 @@ namespace Janus.Windows.CalendarCombo
 		{
 			Brush brush = null;
 			Pen pen = null;
+			LinearGradientBrush ownedBrush = null;
 			// Only flat looks use the pressed or hot styles and the hover pen; 3D looks always
 			// fill with the normal style.
 			if (this.IsFlat)
@@ -416,7 +417,7 @@ namespace Janus.Windows.CalendarCombo
                         // A stand-alone button gets a vertical gradient with a jump at 53% of the
                         // height: the factor rises from 0.3 to 0.35 at one point, giving a
                         // split-face look.
-                        brush = new LinearGradientBrush(clientRectangle, FormatStyle.BackColor, FormatStyle.BackColorGradient, LinearGradientMode.Vertical);
+                        brush = ownedBrush = new LinearGradientBrush(clientRectangle, FormatStyle.BackColor, FormatStyle.BackColorGradient, LinearGradientMode.Vertical);
 						Blend b = new Blend(4);
 						b.Positions = new float[]{0, .53F, .53F, 1};
 						b.Factors = new float[]{0, .3F, .35F, 1};
@@ -428,7 +429,10 @@ namespace Janus.Windows.CalendarCombo
 			}
 			else
 				brush = this.FormatStyle.GetBackgroundBrush(clientRectangle);
-			return DrawButton(graphics, clientRectangle, hover, pressed, brush, pen);
+			Rectangle result = DrawButton(graphics, clientRectangle, hover, pressed, brush, pen);
+			if (ownedBrush != null)
+				ownedBrush.Dispose();
+			return result;
 		}
 
 		/// <summary>
