@@ -574,7 +574,7 @@ namespace Janus.Windows.CalendarCombo
 							else
 							{
 								date = new DateTime(dt.Year,dt.Month,
-									dt.Day,m_value,dt.Minute,dt.Second);
+									dt.Day,m_value % 12,dt.Minute,dt.Second);
 							}
 						}
 						break; 
