@@ -45,8 +45,13 @@ namespace Janus.Windows.CalendarCombo
 		// Returns:
 		//     If the function succeeds, the return value is S_OK. Otherwise, it is
 		//     an error code.
-		[DllImport("uxtheme.dll")]
-		public static extern IntPtr CloseThemeData(ref IntPtr hTheme);
+		public static IntPtr CloseThemeData(ref IntPtr hTheme)
+		{
+			return CloseThemeDataNative(hTheme);
+		}
+
+		[DllImport("uxtheme.dll", EntryPoint = "CloseThemeData")]
+		private static extern IntPtr CloseThemeDataNative(IntPtr hTheme);
 
 		// Summary:
 		//     Draws the visual style background defined by the current theme for a
