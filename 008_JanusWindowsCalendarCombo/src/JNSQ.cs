@@ -240,9 +240,9 @@ namespace Janus.Windows.CalendarCombo
 			int iState = 1;
 
 			if (disabled)
-				iState = 3;
+				iState = 4;
 			else if (pressed)
-				iState = 2;
+				iState = 3;
 
 			JNSO.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
 
