@@ -339,10 +339,10 @@ namespace Janus.Windows.TimeLine
             }
             iX -= first.Rectangle.Left;
             iY -= first.Rectangle.Top;
-            // A point exactly on the bottom or right edge divides to row 6 or column 7, one past
-            // the last index.
-            int iRow = iY / this.cellSize.Height;
-            int iCol = iX / this.cellSize.Width;
+            // A point exactly on the bottom or right edge divides to row 6 or column 7, so the
+            // result is held to the last index.
+            int iRow = Math.Min(iY / this.cellSize.Height, 5);
+            int iCol = Math.Min(iX / this.cellSize.Width, 6);
             CalendarDay retDate = this.days[iRow, iCol];
             // With walkin set, a click on a cell outside the month moves to the nearest day that
             // belongs to it.
@@ -365,6 +365,11 @@ namespace Janus.Windows.TimeLine
             {
                 while (!retDate.IsValidTime)
                 {
+                    if (num < 0)
+                    {
+                        iRow--;
+                        num = 6;
+                    }
                     retDate = this.days[iRow, num];
                     num--;
                 }
