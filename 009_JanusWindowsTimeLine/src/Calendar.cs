@@ -2278,7 +2278,6 @@ namespace Janus.Windows.TimeLine
 						dayInfo.HasEnterTime = true;
 						boldedItemDates.Add(item.StartTime.Date);
 					}
-					date = date.AddDays(1);
 				}
 				if (date > displayRange.End)
 				{
@@ -2859,13 +2858,15 @@ namespace Janus.Windows.TimeLine
 			switch (e.KeyData)
 			{
 				case Keys.Left: // go back one day
-					this.CurrentDate = this.currentDate.AddDays(-1);
+					if (this.currentDate != DateTime.MinValue)
+						this.CurrentDate = this.currentDate.AddDays(-1);
 					break;
 				case Keys.Right: // go ahead one day
 					this.CurrentDate = this.currentDate.AddDays(1);
 					break;
 				case Keys.Up: // go back one week 
-					this.CurrentDate = this.currentDate.AddDays(-7);
+					if (this.currentDate != DateTime.MinValue)
+						this.CurrentDate = this.currentDate.AddDays(-7);
 					break;
 				case Keys.Down: // go ahead one week
 					this.CurrentDate = this.currentDate.AddDays(7);
@@ -3353,7 +3354,8 @@ namespace Janus.Windows.TimeLine
 				{
 					// PageUp and PageDown move the selection by one month. Arrow keys move it by
 					// one day or one week.
-					CurrentDate = this.currentDate.AddMonths(-1);
+					if (this.currentDate != DateTime.MinValue)
+						CurrentDate = this.currentDate.AddMonths(-1);
 					break;
 				}
 				case Keys.PageDown:
