@@ -457,6 +457,13 @@ namespace Janus.Windows.TimeLine.Design.Designer
             {
                 if (currentObject != value)
                 {
+                    // The open editor must commit before the selection moves; if it refuses, the
+                    // tree is put back on the object it is still editing.
+                    if (objectDesigner != null && !objectDesigner.CommitChanges())
+                    {
+                        this.SelectTVTreeByObject(currentObject);
+                        return;
+                    }
                     currentObject = value;
                     // Null and the working hours schema get no editor. Collections open the
                     // collection page and any other object the property-style designer.
@@ -501,7 +508,7 @@ namespace Janus.Windows.TimeLine.Design.Designer
             {
                 // The outgoing editor gets a chance to commit first; if it refuses, the method
                 // returns before assigning, so the old editor stays and the incoming value is
-                // dropped, while SelectedObject has already moved on.
+                // dropped.
                 if (objectDesigner != value)
                 {
                     if (objectDesigner != null)
