@@ -341,6 +341,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// </summary>
 		private void BindFields()
 		{
+			update_expression = false;
 			comboBox0.DataSource = null;
 			comboBox2.DataSource = null;
 			comboBox3.DataSource = null;
@@ -944,7 +945,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// <param name="e">Unused.</param>
 		private void Value_Changed(object sender, System.EventArgs e)
 		{
-			if (_FilterCondition != null)
+			if (_FilterCondition != null && update_expression)
 			{
 				if (sender == comboBox0)
 				{
@@ -972,7 +973,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// <param name="e">Unused.</param>
 		private void Text_Changed(object sender, System.EventArgs e)
 		{
-			if (_FilterCondition != null)
+			if (_FilterCondition != null && update_expression)
 			{
 				string s = ((TextBox)sender).Text;
                 object data = null;
