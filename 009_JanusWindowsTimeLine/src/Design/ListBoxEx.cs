@@ -74,9 +74,9 @@ namespace Janus.Windows.TimeLine.Design
             get { return _selectedIndex; }
             set
             {
-                // The range check tests the current index, not the incoming value, so an
-                // out-of-range value is stored without an exception.
-                if (_selectedIndex < -1 || (_items != null && _selectedIndex > _items.Length - 1))
+                // The range check tests the incoming value, so an out-of-range value throws
+                // an exception instead of being stored.
+                if (value < -1 || (_items == null ? value != -1 : value > _items.Length - 1))
                     throw new ArgumentOutOfRangeException();
 
                 if (_selectedIndex != value)
@@ -120,7 +120,7 @@ namespace Janus.Windows.TimeLine.Design
                     {
                         if (Comparer.Default.Compare(_items[i], value) ==0)
                         {
-                            _selectedIndex = i;
+                            SelectedIndex = i;
                             return;
                         }
                     }
