@@ -213,7 +213,7 @@ namespace Janus.Windows.TimeLine.Design
 				ShowHorizontalScroll = false;
 			}
 
-			if (panelBounds.Height > clientRectangle.Height)
+			if (panelBounds.Height > ClientRectangle.Height)
 			{
 				base.ShowVerticalScroll = true;
 				this.SetVerticalBar(0, this.PanelBounds.Height, ClientRectangle.Height, VerticalFlowLayoutY);
