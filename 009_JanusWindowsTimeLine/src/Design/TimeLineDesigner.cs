@@ -69,9 +69,9 @@ namespace Janus.Windows.TimeLine.Design
 			{
 				TimeLineDesignerDialog designerDialog = new TimeLineDesignerDialog();
 				designerDialog.SetFields((TimeLine)Control);
-				// The dialog result is read right after SetFields; only an OK result raises a
+				// The dialog is shown modally after SetFields; only an OK result raises a
 				// change notification.
-				if(designerDialog.DialogResult == DialogResult.OK)
+				if(designerDialog.ShowDialog() == DialogResult.OK)
 					this.UpdateDesigner();
 			}
 			catch(Exception ex)
