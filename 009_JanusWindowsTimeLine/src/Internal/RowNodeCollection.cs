@@ -146,6 +146,7 @@ namespace Janus.Windows.TimeLine.Internal
 		public void Remove(RowNode node)
 		{
 			this.innerList.Remove(node);
+			RefreshIndexes();
 		}
 
 		public void Resort()
