@@ -69,8 +69,8 @@ namespace Janus.Windows.TimeLine
 			Point pt = new Point(rect.X - 1, rect.Top);
 			// The position is kept on the virtual screen; when the calendar would run past the
 			// bottom edge, it opens above the drop rectangle instead.
-			if (pt.X + Width > SystemInformation.VirtualScreen.Width)
-				pt.X = SystemInformation.VirtualScreen.Width - Width;
+			if (pt.X + Width > SystemInformation.VirtualScreen.Right)
+				pt.X = SystemInformation.VirtualScreen.Right - Width;
 			if (pt.X < SystemInformation.VirtualScreen.Left)
 				pt.X = SystemInformation.VirtualScreen.Left;
 			if (pt.Y + Height > SystemInformation.VirtualScreen.Height)
