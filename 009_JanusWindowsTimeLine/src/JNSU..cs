@@ -212,6 +212,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public Brush GetLeftBrush(Rectangle r)
 		{
+			if (r.Width <= 0 || r.Height <= 0)
+				return new SolidBrush(lightColor);
+
 			Brush lBrush = new LinearGradientBrush(r, lightColor, brightColor, 90F);
 
 			return lBrush;
