@@ -320,8 +320,13 @@ namespace Janus.Windows.TimeLine
     /// <summary>
     /// Closes the theme data handle.
     /// </summary>
-    [DllImport("uxtheme.dll")]
-    public static extern IntPtr CloseThemeData(ref IntPtr hTheme);
+    public static IntPtr CloseThemeData(ref IntPtr hTheme)
+    {
+      return CloseThemeDataNative(hTheme);
+    }
+
+    [DllImport("uxtheme.dll", EntryPoint="CloseThemeData")]
+    private static extern IntPtr CloseThemeDataNative(IntPtr hTheme);
 
     /// <summary>
     /// Draws the background image for a window component.
