@@ -96,6 +96,8 @@ namespace Janus.Windows.TimeLine
             // Rebuilds the derived dark and light colors and their cached pens and brushes from
             // the loaded ControlColor, then notifies the owner.
             this.ResetControlColorState();
+            this.ResetControlTextColorState();
+            this.ResetBackgroundColorState();
         }
 
         /// <summary>
