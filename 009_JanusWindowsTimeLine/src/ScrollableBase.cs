@@ -521,8 +521,9 @@ namespace Janus.Windows.TimeLine
 				if (this.RightToLeft == RightToLeft.Yes)
 				{
 					// In right-to-left layout the vertical bar is on the left, so the area starts
-					// at its right edge. The width is left unchanged in this case.
+					// at its right edge.
 					clientRectangle.X = this.sbrVertical.Bounds.Right;
+					clientRectangle.Width = clientRectangle.Width - this.sbrVertical.Width;
 				}
 				else
 				{
@@ -896,7 +897,7 @@ namespace Janus.Windows.TimeLine
 				// through long keeps 64-bit handles from overflowing. For example, one notch down
 				// gives -120, so the step is -1. A partial notch divides to 0, which scrolls
 				// nothing.
-				int step = unchecked((int)(long)msg.WParam) / 65536 / 120;
+				int step = (unchecked((int)(long)msg.WParam) >> 16) / 120;
 				this.OnMouseWheel(step);
 			}
 			base.WndProc(ref msg);
