@@ -442,6 +442,7 @@ namespace Janus.Windows.TimeLine
         internal TimeLineLayout GetLayout(PersistenceMode mode)
         {
             TimeLineLayout layout = new TimeLineLayout();
+            layout.SetPersistenceMode(mode);
 
             // Serialize layout. Not layout string.
             JanusLayoutWriter jlw = new JanusLayoutWriter();
@@ -703,7 +704,7 @@ namespace Janus.Windows.TimeLine
 
             string check = string.Empty;
             if (defaultFormat == "t")
-                check = "t";
+                check = dt.ToString("t");
             else
             {
                 // A format string that DateTime rejects is measured as its own text, so a bad
