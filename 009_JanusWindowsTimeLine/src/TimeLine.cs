@@ -758,7 +758,7 @@ namespace Janus.Windows.TimeLine
                 res.Add(timeLineFormatStyle);
                 res.Add(groupTotalsFormatStyle);
                 res.Add(itemFormatStyle);
-                res.Add(timescaleTiers);
+                res.Add(tierFormatStyle);
                 res.Add(groupRowFormatStyle);
                 res.Add(selectedFormatStyle);
                 return res;
