@@ -113,6 +113,8 @@ namespace Janus.Windows.TimeLine
             // While this flag is false the insert hook sends no per-field notice; the control gets
             // one Clear notice after the loop instead.
             this.bAddToList = false;
+            try
+            {
             for (int i = 0; i < fields.Length; i++)
             {
                 TimeLineField field = fields[i];
@@ -124,17 +126,21 @@ namespace Janus.Windows.TimeLine
                     else
                         strException = "The specified TimeLine field is already a member of another TimeLine.\r\n" +
                                                                        "An existing TimeLine field cannot be added, it only can be moved using the TimeLine's built-in user interface.";
-                    // A rejected field ends the loop with the flag still false and the fields
-                    // before it added but not yet reported to the control.
+                    // A rejected field ends the loop; the fields before it stay added and are
+                    // reported by the Clear notice below.
                     throw new InvalidOperationException(strException);
                 }
                 field.index = this.Count;
                 field.collection = this;
                 List.Add(field);
             }
+            }
+            finally
+            {
             this.bAddToList = true;
 
             OXChangeCollection(null, EditType.Clear);
+            }
         }
 
         public void Remove(TimeLineField field)
