@@ -86,10 +86,16 @@ namespace Janus.Windows.TimeLine
             set
             {
                 // Assigning the same instance back to its own slot skips the reuse check; any
-                // other value must not already belong to a collection or owner. Unlike Add, the
-                // replaced item keeps its back reference to this collection.
+                // other value must not already belong to a collection or owner. The replaced item
+                // loses its back reference and the new item is linked to this collection.
                 this.OnValidate(innerList[index], value);
-                innerList[index] = value;
+                if (innerList[index] != value)
+                {
+                    this.OnValidate(index, value);
+                    this.OnRemoveComplete(innerList[index]);
+                    innerList[index] = value;
+                    this.OnInsertComplete(index, value);
+                }
             }
         }
 
