@@ -93,6 +93,10 @@ namespace Janus.Windows.TimeLine
 			{
 				if(conditions[i] != null)
 				{
+					// A condition may belong to only one collection at a time.
+					if (conditions[i].Owner != null) throw new System.InvalidOperationException();
+					if(conditions[i].IsValid(tLine) == false)
+						throw new System.ArgumentException();
 					InnerList.Add(conditions[i]);
 					// Count already includes the condition just added, so its index is Count minus
 					// one.
