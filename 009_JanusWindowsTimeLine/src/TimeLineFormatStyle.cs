@@ -134,6 +134,7 @@ namespace Janus.Windows.TimeLine
         private AlphaMode backColorAlphaMode = AlphaMode.Empty;
         private AlphaMode foreColorAlphaMode = AlphaMode.Empty;
         private float opacity = 1;
+        private float fontOpacity = 1;
         private bool notifyChanges = true;
         private float blend = -1;
         private float blendGradient = -1;
@@ -443,6 +444,7 @@ namespace Janus.Windows.TimeLine
             if (baseStyle.font != null)
             {
                 this.font = (Font)baseStyle.font.Clone();
+                this.fontOpacity = baseStyle.fontOpacity;
                 this.fontBold = TriState.Empty;
                 this.fontItalic = TriState.Empty;
                 this.fontStrikeout = TriState.Empty;
@@ -489,6 +491,7 @@ namespace Janus.Windows.TimeLine
             if (baseStyle.font != null)
             {
                 this.font = (Font)baseStyle.font.Clone();
+                this.fontOpacity = baseStyle.fontOpacity;
                 this.fontBold = TriState.Empty;
                 this.fontItalic = TriState.Empty;
                 this.fontStrikeout = TriState.Empty;
@@ -546,6 +549,7 @@ namespace Janus.Windows.TimeLine
             if (this.font != null)
             {
                 styleToUse.font = (Font)this.font.Clone();
+                styleToUse.fontOpacity = this.fontOpacity;
                 styleToUse.fontBold = TriState.Empty;
                 styleToUse.fontItalic = TriState.Empty;
                 styleToUse.fontStrikeout = TriState.Empty;
@@ -598,7 +602,7 @@ namespace Janus.Windows.TimeLine
 
                 opacity = value;
 
-                if (font != null) SetFontWithOpacity(font);
+                if (font != null) ApplyVisualProperties();
             }
         }
 
@@ -658,6 +662,7 @@ namespace Janus.Windows.TimeLine
             if (fs.font != null)
             {
                 fsN.font = fs.font;
+                fsN.fontOpacity = fs.fontOpacity;
             }
             else
             {
@@ -712,6 +717,7 @@ namespace Janus.Windows.TimeLine
             if (fs.font != null)
             {
                 fsN.font = fs.font;
+                fsN.fontOpacity = fs.fontOpacity;
             }
             else
             {
@@ -921,6 +927,7 @@ namespace Janus.Windows.TimeLine
             if (!object.ReferenceEquals(font, this.font))
             {
                 this.font = font;
+                this.fontOpacity = 1;
                 OnPropertyChanged();
             }
         }
@@ -950,6 +957,7 @@ namespace Janus.Windows.TimeLine
         {
             if (font != null)
                 return font;
+            fontOpacity = 1;
 
             if (fontBold == TriState.Empty &&
                 fontItalic == TriState.Empty &&
@@ -976,8 +984,9 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Rebuilds font from its name and point size with the tri-state flags applied. An Empty
         /// flag keeps the current font's own setting. The old font is disposed, so a reference to
-        /// it held elsewhere must not be used afterwards. The size is scaled by opacity: 10 pt at
-        /// opacity 1.5 becomes 15 pt.
+        /// it held elsewhere must not be used afterwards. The size is rescaled from the opacity
+        /// already applied to the font to the current opacity: an unscaled 10 pt font at opacity
+        /// 1.5 becomes 15 pt.
         /// </summary>
         internal void ApplyVisualProperties()
         {
@@ -1031,9 +1040,9 @@ namespace Janus.Windows.TimeLine
                 if (underscore)
                     style |= FontStyle.Underline;
 
-                if (opacity != 1)
+                if (opacity != fontOpacity)
                 {
-                    size *= opacity;
+                    size = size / fontOpacity * opacity;
                 }
 
                 font.Dispose();
@@ -1042,6 +1051,7 @@ namespace Janus.Windows.TimeLine
                 // The two-argument size overload uses points, which matches SizeInPoints read
                 // above.
                 font = new Font(fontName, size, style);
+                fontOpacity = opacity;
             }
         }
 		#endregion
