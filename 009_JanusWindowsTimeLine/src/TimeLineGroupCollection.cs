@@ -179,6 +179,17 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// "Internal use"
 		/// </summary>
+		protected override void OnClear()
+		{
+			foreach (TimeLineGroup group in InnerList)
+			{
+				group.groupCollection = null;
+				group.index = -1;
+			}
+		}
+		/// <summary>
+		/// "Internal use"
+		/// </summary>
 		protected override void OnClearComplete()
 		{
 			if (deserializing == true)
