@@ -111,11 +111,10 @@ namespace Janus.Windows.TimeLine
 				info.AddValue("IsWorkingTime", isWorkingTime);
 			if (tagValue != null)
 			{
-				if (tagValue.GetType() != typeof (string))
+				if (tagValue.GetType().IsEnum)
 					info.AddValue("Tag.TypeName", tagValue.GetType().FullName);
 				if (tagValue.GetType().IsEnum)
 				{
-					int n = (int) tagValue;
 					info.AddValue("Tag", tagValue);
 				}
 				else
