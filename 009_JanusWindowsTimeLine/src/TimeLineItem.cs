@@ -165,7 +165,8 @@ namespace Janus.Windows.TimeLine
                     {
                         // Example: 10:30 on day D to 14:00 on D gives D 00:00 to D+1 00:00.
                         this.StartTime = this.StartTime.Date;
-                        this.EndTime = this.EndTime.Date.AddDays(1);
+                        if (this.EndTime.TimeOfDay != TimeSpan.Zero || this.EndTime <= this.StartTime)
+                            this.EndTime = this.EndTime.Date.AddDays(1);
                     }
                     else
                     {
