@@ -481,7 +481,7 @@ namespace Janus.Windows.TimeLine
 				TimeLineLayout controlLayout = Control.GetLayout();
 				// The layout counts as dirty whenever either side has any layout references,
 				// because Equals returns false in that case.
-				bool isDirty = !Equals(GetInheritedLayout());
+				bool isDirty = !controlLayout.Equals(GetInheritedLayout());
 
 				return isDirty;
 			}
@@ -827,9 +827,9 @@ namespace Janus.Windows.TimeLine
 
             TimeLineLayout layout;
 
-            // GetInheritedLayout returns a new merged instance here, because StandAlone being
-            // false implies a parent exists.
-            layout = this.GetInheritedLayout();
+            // GetInheritedLayout returns a new merged instance when a parent exists; without a
+            // parent a copy is taken so this instance is not changed.
+            layout = this.ParentLayout == null ? CloneLayout(false) : this.GetInheritedLayout();
 
             layout.dataMember = this.DataMember;
             layout.dataSource = this.DataSource;
