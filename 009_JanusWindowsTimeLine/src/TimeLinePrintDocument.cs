@@ -683,6 +683,10 @@ namespace Janus.Windows.TimeLine
             // The width is re-derived so that the page count times the available width covers
             // every interval. For example, 2 pages × 1000 px over 30 intervals gives 66 px per
             // interval.
+            if (intervals == 0)
+            {
+                intervals = 1;
+            }
             intervalWidth = (pages * availableWidth) / intervals;
             // Float division here keeps the fractional interval that spills onto each page.
             intervalsPerPage = (float)availableWidth / intervalWidth;
@@ -1309,6 +1313,10 @@ namespace Janus.Windows.TimeLine
                 PaintHeadersAndFooters(e.Graphics, e.MarginBounds, format);
                 format.Dispose();
                 format = null;
+            }
+            else
+            {
+                currentRow += rowCount;
             }
 
             // Pages run rows-first. All vertical pages for one date window print before the window
