@@ -144,13 +144,13 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                // The loop casts every entry to TimeLineItem, so a selected group row in the list
-                // throws an InvalidCastException before any key is compared.
-                foreach (TimeLineItem item in this.selectedItems)
+                // Entries without an Item are selected group rows and are skipped when keys are
+                // compared.
+                foreach (ITimeLineObject item in this.selectedItems)
                 {
                     // Key comparison is ordinal and case-sensitive, unlike the stored filter
                     // collection.
-                    if (item.Key == key)
+                    if (item.Item != null && item.Item.Key == key)
                     {
                         return item;
                     }
