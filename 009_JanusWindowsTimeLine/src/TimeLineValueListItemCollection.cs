@@ -184,7 +184,10 @@ namespace Janus.Windows.TimeLine
 							ms.Position = 0;
 							try
 							{
-								image = Image.FromStream(ms);
+								using (Image streamImage = Image.FromStream(ms))
+								{
+									image = new Bitmap(streamImage);
+								}
 							}
 							catch 
 							{
