@@ -285,8 +285,8 @@ namespace Janus.Windows.TimeLine
         internal bool PlusYear
 		{
 			get { return this.plusYear; }
-			// The setter ignores its value and always stores true.
-			set { this.plusYear = true; }
+			// The setter stores the given value.
+			set { this.plusYear = value; }
 		}
 
 		private void Invalidate()
