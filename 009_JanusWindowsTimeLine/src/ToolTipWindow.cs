@@ -179,11 +179,14 @@ namespace Janus.Windows.TimeLine
                 Rectangle rectangle = new Rectangle(bounds.Left + 4, bounds.Bottom, 4, 4);
                 gfx.DrawImageUnscaled(this.NormalCorner, rectangle);
 
-                rectangle = new Rectangle(bounds.Left + 8, bounds.Bottom, bounds.Width - 8, 4);
-                Brush backgroundBottomEdgeBrush = new LinearGradientBrush(rectangle, backgroundColor,
-                                                                                    transparentColor, 90.0F);
-                gfx.FillRectangle(backgroundBottomEdgeBrush, rectangle);
-                backgroundBottomEdgeBrush.Dispose();
+                if (bounds.Width > 8)
+                {
+                    rectangle = new Rectangle(bounds.Left + 8, bounds.Bottom, bounds.Width - 8, 4);
+                    Brush backgroundBottomEdgeBrush = new LinearGradientBrush(rectangle, backgroundColor,
+                                                                                        transparentColor, 90.0F);
+                    gfx.FillRectangle(backgroundBottomEdgeBrush, rectangle);
+                    backgroundBottomEdgeBrush.Dispose();
+                }
             }
 
             // The outer corner piece is always drawn, whatever the size.
@@ -349,7 +352,37 @@ namespace Janus.Windows.TimeLine
             // off and starts fully opaque.
             if (this.IsLayered && this.slowTransition)
             {
+                if (this.tTransition == null)
+                {
+                    this.tTransition = new Timer();
+                    this.tTransition.Interval = 70;
+                    this.tTransition.Tick += new EventHandler(this.TransitionTimerTick);
+                }
                 this.tTransition.Start();
+            }
+            else if (this.IsLayered)
+            {
+                this.createAlphaMask(this.visiblePos);
+            }
+        }
+
+        private void watchMessages()
+        {
+            if (this.tHide != null)
+            {
+                this.tHide.Dispose();
+                this.tHide = null;
+            }
+            SecurityPermission permission1 = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
+            permission1.Assert();
+            try
+            {
+                Application.RemoveMessageFilter(this);
+                Application.AddMessageFilter(this);
+            }
+            finally
+            {
+                CodeAccessPermission.RevertAssert();
             }
         }
 
@@ -396,6 +429,7 @@ namespace Janus.Windows.TimeLine
 
         private void CreateAndShowOpaqueBox()
         {
+            this.watchMessages();
             createOpaqueWindow();
             //Shows the standard arrow cursor
             NativeMethods.SetCursor(NativeMethods.LoadCursor(IntPtr.Zero, 32512u));
@@ -474,6 +508,8 @@ namespace Janus.Windows.TimeLine
             }
 
             //The message filter is removed shortly afterwards by a timer.
+            if (this.tHide != null)
+                this.tHide.Dispose();
             this.tHide = new Timer();
             this.tHide.Tick += new EventHandler(this.TimerTick2);
             this.tHide.Interval = 10;
