@@ -29,8 +29,7 @@ namespace Janus.Windows.ButtonBar.Design
 			{
 				return true;
 			}
-			// This ignores the context and calls the context-free base overload.
-			return base.CanConvertTo(type);
+			return base.CanConvertTo(context, type);
 		}
 			
 		
