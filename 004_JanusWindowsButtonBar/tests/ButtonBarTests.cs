@@ -100,6 +100,7 @@ namespace Janus.Windows.ButtonBar.Tests
         {
             bar.BorderStyle = Janus.Windows.ButtonBar.BorderStyle.Flat;
             bar.HeaderGroupVisible = false;
+            contacts.BackGroundImageDrawMode = ImageDrawMode.None;
             MemoryStream stream = new MemoryStream();
             bar.SaveLayoutFile(stream);
 
@@ -111,8 +112,29 @@ namespace Janus.Windows.ButtonBar.Tests
             Assert.False(other.HeaderGroupVisible);
             Assert.Equal(2, other.Groups.Count);
             Assert.Equal("Deals", other.Groups[1].Text);
+            Assert.Equal(new[] { ImageDrawMode.None, ImageDrawMode.Stretched }, new[] { other.Groups[0].BackGroundImageDrawMode, other.Groups[1].BackGroundImageDrawMode });
             Assert.Equal(new[] { "New contact", "Find a contact" }, new[] { other.Groups[0].Items[0].Text, other.Groups[0].Items[1].Text });
             Assert.Same(other.Groups[0], other.Groups[0].Items[1].Group);
+        }
+
+        [Fact]
+        public void TheBackgroundStyleStillRepaintsTheBarAfterAContainerGroupHasPainted()
+        {
+            bar.ThemedAreas = ThemedArea.None;
+            bar.GroupsBackgroundFormatStyle.BackColor = Color.Navy;
+            contacts.Container = true;
+            Paint();
+            int invalidated = 0;
+            bar.Invalidated += (s, e) => invalidated++;
+            bar.GroupsBackgroundFormatStyle.BackColor = Color.Red;
+            Assert.True(invalidated > 0);
+        }
+
+        [Fact]
+        public void ConvertersAnswerForTypesTheyLeaveToTheirBase()
+        {
+            Assert.True(System.ComponentModel.TypeDescriptor.GetConverter(typeof(ButtonBarItem)).CanConvertTo(typeof(string)));
+            Assert.False(System.ComponentModel.TypeDescriptor.GetProperties(bar)["ThemedAreas"].Converter.CanConvertTo(typeof(int)));
         }
     }
 }
