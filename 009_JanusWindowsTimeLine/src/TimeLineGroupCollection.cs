@@ -86,8 +86,10 @@ namespace Janus.Windows.TimeLine
 		public void AddRange(TimeLineGroup[] groups)
 		{
 			// Turned off for the loop, so each List.Add skips its own refresh. If one element
-			// fails a check, the flag stays false and the groups added before it remain.
+			// fails a check, the groups added before it remain and are applied below.
 			deserializing = false;
+			try
+			{
 			for (int i = 0; i < groups.Length; i++)
 			{
 				TimeLineGroup group = groups[i];
@@ -103,9 +105,13 @@ namespace Janus.Windows.TimeLine
 				group.groupCollection = this;
 				List.Add(group);
 			}
+			}
+			finally
+			{
 			// A single refresh covers the whole range.
 			deserializing = true;
 			this.ApplyGroupCollection();
+			}
 		}
 
 		internal void MoveTo(int destIndex, TimeLineGroup group)
@@ -140,13 +146,13 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void Insert(int index,TimeLineGroup group)
 		{
-			deserializing = false;
 			if (group == null)
 				throw new ArgumentNullException();
 			if (group.groupCollection != null)
 				throw new InvalidOperationException();
 			if (!group.TimeLineMatch(this.timeLine))
 				throw new ArgumentException(); 
+			deserializing = false;
 			// An index past the end appends the group. A negative index is passed through to the
 			// list.
 			if (index > Count)
