@@ -294,4 +294,50 @@ public class TimeLineTests : IDisposable
         Assert.False(timeLine.ShowLabel);
         Assert.Equal(1, timeLine.Groups.Count);
     }
+
+    [Fact]
+    public void GroupsAndFieldsClearedOrRefusedCanBeAddedAndRemovedAgain()
+    {
+        TimeLineGroup group = timeLine.Groups[0];
+        timeLine.Groups.Clear();
+        timeLine.Groups.Add(group);
+        Assert.Equal(0, group.Index);
+
+        // What is already in the collection is refused; removing it afterwards still unlinks it.
+        Assert.Throws<InvalidOperationException>(() => timeLine.Groups.AddRange(new TimeLineGroup[] { group }));
+        timeLine.Groups.Remove(group);
+        Assert.Null(group.TimeLine);
+        Assert.Throws<InvalidOperationException>(() => timeLine.Fields.AddRange(new TimeLineField[] { team }));
+        timeLine.Fields.Remove(team);
+        Assert.Null(team.TimeLine);
+    }
+
+    [Fact]
+    public void AllDayEventKeepsAnItemThatEndsAtMidnight()
+    {
+        Item("Plan").AllDayEvent = true;
+        Assert.Equal(day.AddDays(2), Item("Plan").EndTime);
+    }
+
+    [Fact]
+    public void SelectedItemIsFoundByKeyBesideASelectedGroupRow()
+    {
+        TimeLineItem plan = Item("Plan");
+        plan.Key = "plan";
+        timeLine.SelectedItems.Add(plan.ParentRow);
+        timeLine.SelectedItems.Add(plan);
+        Assert.Same(plan, timeLine.SelectedItems["plan"]);
+    }
+
+    [Fact]
+    public void CurrentLayoutIsDirtyOnceTheTimeLineChanges()
+    {
+        TimeLineLayout layout = timeLine.GetLayout();
+        timeLine.Layouts.Add(layout);
+        timeLine.CurrentLayout = layout;
+        layout.Update();
+        Assert.False(layout.IsDirty());
+        timeLine.GroupIndent = 35;
+        Assert.True(layout.IsDirty());
+    }
 }
