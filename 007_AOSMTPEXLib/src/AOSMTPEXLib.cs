@@ -145,7 +145,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -204,7 +204,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -263,7 +263,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -322,7 +322,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -381,7 +381,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -440,7 +440,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -499,7 +499,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
@@ -558,7 +558,7 @@ namespace AOSMTPEXLib
 		    lock(this)
 		    {
 			    int nIndex = -1;
-			    int nCount = m_aEventSinkHelpers.Count;
+			    int nCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 			    for(int i = 0; i < nCount; i++)
 			    {
 				    // Does the delegate match?
