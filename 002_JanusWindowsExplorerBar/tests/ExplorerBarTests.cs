@@ -128,6 +128,10 @@ namespace Janus.Windows.ExplorerBar.Tests
         {
             bar.Columns = 2;
             places.Expanded = false;
+            bar.GroupsFormatStyle.FontName = "Serif";
+            bar.VisualStyleAreas.HoverItemStyle = VisualStyle.Office2003;
+            bar.VisualStyleAreas.GroupHeaderStyle = VisualStyle.Standard;
+            tasks.Items[0].ImageSelectedIndex = 2;
             MemoryStream stream = new MemoryStream();
             bar.SaveLayoutFile(stream);
 
@@ -141,6 +145,23 @@ namespace Janus.Windows.ExplorerBar.Tests
             Assert.False(other.Groups[1].Expanded);
             Assert.Equal(new[] { "New contact", "Find a contact" }, new[] { other.Groups[0].Items[0].Text, other.Groups[0].Items[1].Text });
             Assert.Same(other.Groups[0], other.Groups[0].Items[1].Group);
+            Assert.Equal("Serif", other.GroupsFormatStyle.FontName);
+            Assert.Equal(VisualStyle.Office2003, other.VisualStyleAreas.HoverItemStyle);
+            Assert.Equal(VisualStyle.Standard, other.VisualStyleAreas.GroupHeaderStyle);
+            Assert.Equal(VisualStyle.Default, other.VisualStyleAreas.SelectedItemStyle);
+            Assert.Equal(2, other.Groups[0].Items[0].ImageSelectedIndex);
+        }
+
+        [Fact]
+        public void TheCurrentLayoutIsDirtyOnceTheBarChanges()
+        {
+            ExplorerBarLayout layout = bar.GetLayout();
+            bar.Layouts.Add(layout);
+            bar.CurrentLayout = layout;
+            layout.Update();
+            Assert.False(layout.IsDirty());
+            bar.Columns = 2;
+            Assert.True(layout.IsDirty());
         }
     }
 }
