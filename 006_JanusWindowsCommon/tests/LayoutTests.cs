@@ -150,5 +150,17 @@ namespace Janus.Windows.Common.Tests
             merger.MergeLayouts(merged, parent, increment);
             Assert.Equal(child.LayoutString, merged.LayoutString);
         }
+
+        [Fact]
+        public void AnIncrementKeepsTheChangedChildrenOfAnUnkeyedCollectionMember()
+        {
+            Layout parent = new Layout { LayoutString = "<L><Cols col=\"true\"><S><H>5</H><W>10</W></S></Cols></L>" };
+            Layout child = new Layout { LayoutString = "<L><Cols col=\"true\"><S><H>5</H><W>12</W></S></Cols></L>" };
+            Layout increment = new Layout(), merged = new Layout();
+            JanusLayoutMerger merger = new JanusLayoutMerger();
+            merger.CreateIncrementalLayout(increment, parent, child);
+            merger.MergeLayouts(merged, parent, increment);
+            Assert.Equal(child.LayoutString, merged.LayoutString);
+        }
     }
 }
