@@ -153,6 +153,15 @@ namespace Janus.Windows.ExplorerBar.Tests
         }
 
         [Fact]
+        public void AResetStyleKeepsTheColoursOfTheBarsVisualStyle()
+        {
+            bar.VisualStyle = VisualStyle.Office2003;
+            Color back = bar.GroupsFormatStyle.BackColor;
+            bar.GroupsFormatStyle.Reset();
+            Assert.Equal(back, bar.GroupsFormatStyle.BackColor);
+        }
+
+        [Fact]
         public void TheCurrentLayoutIsDirtyOnceTheBarChanges()
         {
             ExplorerBarLayout layout = bar.GetLayout();
