@@ -3209,8 +3209,8 @@ namespace Janus.Windows.TimeLine
 
 			// Keeps the drop-down inside the virtual screen horizontally. If it would run past the
 			// bottom, it opens above the owner rectangle instead.
-			if (pt.X + this.Width > SystemInformation.VirtualScreen.Width)
-				pt.X = SystemInformation.VirtualScreen.Width - this.Width;
+			if (pt.X + this.Width > SystemInformation.VirtualScreen.Right)
+				pt.X = SystemInformation.VirtualScreen.Right - this.Width;
 
 			if (pt.X < SystemInformation.VirtualScreen.Left)
 				pt.X = SystemInformation.VirtualScreen.Left;
