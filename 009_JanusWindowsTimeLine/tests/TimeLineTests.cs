@@ -123,6 +123,16 @@ public class TimeLineTests : IDisposable
     }
 
     [Fact]
+    public void RightToLeftTheItemAreaLiesBetweenTheVerticalBarAndTheRightBorder()
+    {
+        timeLine.VerticalScrollBar = VerticalScrollBar.Always;
+        Rectangle leftToRight = timeLine.ClientRectangle;
+        timeLine.RightToLeft = RightToLeft.Yes;
+        Assert.Equal(leftToRight.X + SystemInformation.VerticalScrollBarWidth, timeLine.ClientRectangle.X);
+        Assert.Equal(leftToRight.Width, timeLine.ClientRectangle.Width);
+    }
+
+    [Fact]
     public void AClickSelectsTheItemAndEnterEditsIt()
     {
         int changes = 0;
