@@ -258,9 +258,9 @@ namespace Janus.Windows.TimeLine
             if (msg.Msg == 0x20a)
             {
                 // WM_MOUSEWHEEL keeps the wheel distance in the high word of WParam, and 120 is
-                // one notch. With no keys held, a WParam of 0x00780000 gives 7864320 / 65536 =
-                // 120, then 120 / 120 = 1 notch. Anything under a full notch gives 0.
-                int delta = (int)(long)msg.WParam / 65536 / 120;
+                // one notch. A WParam of 0x00780000 gives 7864320 >> 16 = 120, then 120 / 120 = 1
+                // notch, whatever keys the low word holds. Anything under a full notch gives 0.
+                int delta = ((int)(long)msg.WParam >> 16) / 120;
                 this.ScrollByWheel(delta);
                 return;
             }
