@@ -122,6 +122,23 @@ public class TimeLineTests : IDisposable
         throw new InvalidOperationException("no " + area);
     }
 
+    // A wheel notch toward the user, as the message loop hands it to the TimeLine.
+    [Fact]
+    public void AWheelNotchDownScrollsTheRowsAlsoWithShiftHeld()
+    {
+        DataTable tasks = (DataTable)timeLine.DataSource;
+        for (int i = 0; i < 20; i++)
+            tasks.Rows.Add(day, day.AddDays(1), "More " + i, "Team " + i);
+        timeLine.Refetch();
+        Redraw();
+        int x = timeLine.IntervalWidth + timeLine.IntervalWidth / 2;
+        int top = RowOf("Plan", x);
+        object[] wheel = { Message.Create(timeLine.Handle, 0x20a, (IntPtr)((-120 << 16) | 4), IntPtr.Zero) };
+        typeof(TimeLine).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(timeLine, wheel);
+        Redraw();
+        Assert.True(RowOf("Plan", x) < top);
+    }
+
     [Fact]
     public void RightToLeftTheItemAreaLiesBetweenTheVerticalBarAndTheRightBorder()
     {
