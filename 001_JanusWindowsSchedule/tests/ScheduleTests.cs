@@ -382,5 +382,78 @@ namespace Janus.Windows.Schedule.Tests
             other.LoadAppointments(ms);
             Assert.Equal("ItemType", other.Fields["ItemType"].DataMember);
         }
+
+        [Fact]
+        public void NegatedConditionHidesTheAppointmentsItMatches()
+        {
+            System.Data.DataTable table = new System.Data.DataTable("tblCalendarItems");
+            table.Columns.Add("StartDateTime", typeof(DateTime));
+            table.Columns.Add("EndDateTime", typeof(DateTime));
+            table.Columns.Add("ItemType", typeof(string));
+            table.Rows.Add(Day(4).AddHours(9), Day(4).AddHours(10), "ToDo");
+            table.Rows.Add(Day(4).AddHours(11), Day(4).AddHours(12), "Appointment");
+            schedule.StartTimeMember = "StartDateTime";
+            schedule.EndTimeMember = "EndDateTime";
+            ScheduleField field = new ScheduleField("ItemType");
+            schedule.Fields.Add(field);
+            schedule.DataSource = table;
+            ScheduleFilterCondition notToDo = new ScheduleFilterCondition(field, ConditionOperator.Equal, "ToDo");
+            notToDo.Negation = true;
+            schedule.FilterCondition = notToDo;
+            Assert.Equal(new[] { Day(4).AddHours(11) }, StartsOn(Day(4)));
+        }
+
+        [Fact]
+        public void LayoutWithoutOwnersKeepsTheOwners()
+        {
+            schedule.Owners.Add("1", "1");
+            ScheduleLayout layout = new ScheduleLayout();
+            layout.LayoutString = "<ScheduleLayoutData />";
+            schedule.DesignTimeLayout = layout;
+            Assert.Single(schedule.Owners.Cast<ScheduleAppointmentOwner>());
+        }
+
+        [Fact]
+        public void ChildLayoutMarkedCurrentSavesAndLoads()
+        {
+            ScheduleLayout parent = new ScheduleLayout();
+            ScheduleLayout child = new ScheduleLayout();
+            parent.ChildLayouts.Add(child);
+            child.IsCurrentLayout = true;
+            ScheduleLayout loaded = ScheduleLayout.FromXMLString(parent.GetXmlString());
+            Assert.True(loaded.ChildLayouts[0].IsCurrentLayout);
+        }
+
+        [Fact]
+        public void InsertedOwnerRenumbersTheOwnersAfterIt()
+        {
+            schedule.Owners.Add("1", "1");
+            schedule.Owners.Add("2", "2");
+            schedule.Owners.Insert(0, new ScheduleAppointmentOwner("0", "0"));
+            Assert.Equal(new[] { 0, 1, 2 }, schedule.Owners.Cast<ScheduleAppointmentOwner>().Select(o => o.Index).ToArray());
+        }
+
+        [Fact]
+        public void EnterOnASelectedTimeAddsNoAppointment()
+        {
+            schedule.View = ScheduleView.DayView;
+            schedule.Date = Day(4);
+            var down = typeof(Control).GetMethod("OnMouseDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            down.Invoke(schedule, new object[] { new MouseEventArgs(MouseButtons.Left, 1, schedule.Width / 2, schedule.Height / 2, 0) });
+            var press = typeof(Control).GetMethod("OnKeyPress", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            foreach (char c in new[] { '\r', '\t' })
+                press.Invoke(schedule, new object[] { new KeyPressEventArgs(c) });
+            Assert.Empty(schedule.Appointments.Cast<ScheduleAppointment>());
+            press.Invoke(schedule, new object[] { new KeyPressEventArgs('V') });
+            Assert.Single(schedule.Appointments.Cast<ScheduleAppointment>());
+        }
+
+        [Fact]
+        public void CurrentTimeMarkerIsRefreshedEveryMinute()
+        {
+            schedule.HighlightCurrentTime = TriState.True;
+            var timer = (Timer)typeof(Schedule).GetField("currentTimeTimer", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(schedule);
+            Assert.Equal(60000, timer.Interval);
+        }
     }
 }
