@@ -3666,7 +3666,7 @@ namespace Janus.Windows.Schedule
 						this.schedule.MaxDate = this.maxDate;
 					this.monthSelector.MaxDate = this.maxDate;
 
-					DateTime lastMonth = this.firstMonth.AddMonths(1);
+					DateTime lastMonth = this.firstMonth;
 					if (this.months.Length > 1)
 						lastMonth = this.firstMonth.AddMonths(this.months.Length - 1);
 					lastMonth = new DateTime(lastMonth.Year, lastMonth.Month, DateTime.DaysInMonth(lastMonth.Year, lastMonth.Month));
