@@ -289,14 +289,14 @@ namespace Janus.Windows.Schedule
 							g.FillRectangle(bgB,tmp);
 						}
 		
-						g.DrawString (dt.ToString("MMMM y" , System.Windows.Forms.Application.CurrentCulture), this.Font , _windowStyle.GetForeBrush(SystemColors.Highlight), (RectangleF ) tmp, sf);
+						g.DrawString (dt.ToString("MMMM yyyy" , System.Windows.Forms.Application.CurrentCulture), this.Font , _windowStyle.GetForeBrush(SystemColors.Highlight), (RectangleF ) tmp, sf);
 						continue;
 					}
 				}
 			
 				g.FillRectangle (b, tmp);
 
-				g.DrawString (dt.ToString("MMMM y" , System.Windows.Forms.Application.CurrentCulture), this.Font , f, tmp, sf);
+				g.DrawString (dt.ToString("MMMM yyyy" , System.Windows.Forms.Application.CurrentCulture), this.Font , f, tmp, sf);
 			
 			}
 		
