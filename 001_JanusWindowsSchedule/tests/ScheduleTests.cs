@@ -33,6 +33,35 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void CountEndedPatternsGiveAllTheirOccurrences()
+        {
+            // 2024-03-20 is a Wednesday: after the 15th and the 10th of March, before March's last
+            // Friday (the 29th).
+            DateTime start = new DateTime(2024, 3, 20);
+            RecurrencePattern monthly = Pattern(RecurrenceType.Monthly, start, TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            monthly.DayOfMonth = 15;
+            RecurrencePattern yearly = Pattern(RecurrenceType.Yearly, start, TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            yearly.MonthOfYear = 3;
+            yearly.DayOfMonth = 10;
+            RecurrencePattern yearNth = Pattern(RecurrenceType.YearNth, start, TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            yearNth.MonthOfYear = 3;
+            yearNth.DayOfWeek = ScheduleDayOfWeek.Friday;
+            yearNth.OccurrenceInMonth = OccurrenceInMonth.Last;
+            RecurrencePattern weekly = Pattern(RecurrenceType.Weekly, start, TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            weekly.DayOfWeek = ScheduleDayOfWeek.Sunday | ScheduleDayOfWeek.Wednesday;
+            // On the 31st: the 30-day months take their last day.
+            RecurrencePattern monthEnd = Pattern(RecurrenceType.Monthly, new DateTime(2024, 3, 1), TimeSpan.FromHours(9), TimeSpan.FromHours(1));
+            monthEnd.DayOfMonth = 31;
+            foreach (RecurrencePattern p in new[] { monthly, yearly, yearNth, weekly, monthEnd })
+            {
+                p.Interval = 1;
+                p.RecurrenceEndMode = RecurrenceEndMode.Occurrences;
+                p.Occurrences = 4;
+                Assert.Equal(4, p.GetOccurrences(new DateRange(new DateTime(2024, 1, 1), new DateTime(2030, 1, 1))).Length);
+            }
+        }
+
+        [Fact]
         public void DailyEveryTwoDaysEndsAfterFiveOccurrences()
         {
             RecurrencePattern p = Pattern(RecurrenceType.Daily, new DateTime(2024, 3, 1), TimeSpan.FromHours(9), TimeSpan.FromHours(1));
