@@ -668,7 +668,7 @@ namespace Janus.Windows.CalendarCombo
 
 		/// <summary>
 		/// Angles are in degrees: Horizontal uses 0, Vertical 90, Diagonal 45 and DiagonalBackward
-		/// 225. Solid, Empty and any other mode give a solid brush of color1.
+		/// 135. Solid, Empty and any other mode give a solid brush of color1.
 		/// </summary>
 		private Brush CreateBrush(Color color1, Color color2, System.Drawing.Rectangle r, BackgroundGradientMode mode)
 		{
@@ -677,7 +677,7 @@ namespace Janus.Windows.CalendarCombo
 				case (BackgroundGradientMode.Diagonal):
 					return new LinearGradientBrush(r, color1, color2, 45.0F);
 				case (BackgroundGradientMode.DiagonalBackward):
-					return new LinearGradientBrush(r, color1, color2, 225F);
+					return new LinearGradientBrush(r, color1, color2, 135F);
 				case (BackgroundGradientMode.Horizontal):
 					return new LinearGradientBrush(r, color1, color2, 0.0F);
 				case (BackgroundGradientMode.Vertical):
