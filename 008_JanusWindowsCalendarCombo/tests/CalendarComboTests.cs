@@ -32,6 +32,12 @@ namespace Janus.Windows.CalendarCombo.Tests
             Application.DoEvents();
         }
 
+        static void Invoke(Control control, string method, params object[] arguments)
+        {
+            control.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(control, arguments);
+            Application.DoEvents();
+        }
+
         static Point FindDay(Calendar calendar, DateTime day)
         {
             for (int y = 0; y < calendar.Height; y += 2)
@@ -113,6 +119,10 @@ namespace Janus.Windows.CalendarCombo.Tests
             combo.TextBox.Text = "tomorrow";
             Assert.Equal(date.AddDays(1), combo.Value);
             Assert.False(combo.IsNullDate);
+
+            combo.Text = "";
+            Assert.Equal("", combo.TextBox.Text);
+            Assert.True(combo.IsNullDate);
         }
 
         [Fact]
@@ -163,6 +173,9 @@ namespace Janus.Windows.CalendarCombo.Tests
             combo.MaxDate = new DateTime(2026, 9, 30);
             calendar.FirstMonth = new DateTime(2027, 1, 1);
             Assert.Equal(new DateTime(2026, 9, 1), calendar.FirstMonth);
+            // A limit after the shown month leaves the month shown.
+            combo.MaxDate = new DateTime(2026, 10, 10);
+            Assert.Equal(new DateTime(2026, 9, 1), calendar.FirstMonth);
         }
 
         [Fact]
@@ -191,6 +204,27 @@ namespace Janus.Windows.CalendarCombo.Tests
             Assert.False(combo.IsNullDate);
             Assert.Equal(DateTime.Today, combo.Value.Date);
             Assert.Equal(1, today);
+        }
+
+        [Fact]
+        public void F4DropsTheCalendarOnceAndClipboardKeysKeepAReadOnlyOrNonNullableDate()
+        {
+            int droppingDown = 0, dropDown = 0;
+            combo.DroppingDown += (sender, e) => droppingDown++;
+            combo.DropDown += (sender, e) => dropDown++;
+            Invoke(combo, "ProcessDialogKey", Keys.F4);
+            Assert.True(combo.DroppedDown);
+            Assert.Equal(1, droppingDown);
+            Assert.Equal(1, dropDown);
+            combo.DroppedDown = false;
+
+            combo.Value = new DateTime(2026, 3, 15);
+            Invoke(combo, "ProcessDialogKey", Keys.Control | Keys.X);
+            Assert.False(combo.IsNullDate);
+            combo.Value = new DateTime(2026, 4, 1);
+            combo.ReadOnly = true;
+            Invoke(combo, "ProcessDialogKey", Keys.Control | Keys.V);
+            Assert.Equal(new DateTime(2026, 4, 1), combo.Value);
         }
     }
 }
