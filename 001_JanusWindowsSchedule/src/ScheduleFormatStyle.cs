@@ -1081,10 +1081,10 @@ namespace Janus.Windows.Schedule
 				}
 				case BackgroundGradientMode.DiagonalBackwards:
 				{
-					return new LinearGradientBrush(bounds, color1, color2, 225f);
+					return new LinearGradientBrush(bounds, color1, color2, 135f);
 				}
 				// The Solid, Empty and any unlisted modes fill with color1 only. Gradient angles
-				// are 0 for horizontal, 90 for vertical, 45 for diagonal and 225 for diagonal
+				// are 0 for horizontal, 90 for vertical, 45 for diagonal and 135 for diagonal
 				// backwards.
 				default:
 				{

@@ -1095,7 +1095,7 @@ namespace Janus.Windows.ExplorerBar
                 case BackgroundGradientMode.Diagonal:
                     return new System.Drawing.Drawing2D.LinearGradientBrush(bounds, backColorFirst, backColorSecond, 45f);
                 case BackgroundGradientMode.DiagonalBackwards:
-                    return new System.Drawing.Drawing2D.LinearGradientBrush(bounds, backColorFirst, backColorSecond, 225f);
+                    return new System.Drawing.Drawing2D.LinearGradientBrush(bounds, backColorFirst, backColorSecond, 135f);
                 case BackgroundGradientMode.Horizontal:
                     return new System.Drawing.Drawing2D.LinearGradientBrush(bounds, backColorFirst, backColorSecond, 0f);
                 case BackgroundGradientMode.Vertical:

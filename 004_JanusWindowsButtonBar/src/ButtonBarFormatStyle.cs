@@ -998,7 +998,7 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Angles follow the LinearGradientBrush convention, measured clockwise from the x axis: 0
-		/// is left to right, 90 is top to bottom, and 45 and 225 are the two diagonals. Unknown
+		/// is left to right, 90 is top to bottom, and 45 and 135 are the two diagonals. Unknown
 		/// modes paint solid color1.
 		/// </summary>
 		private System.Drawing.Brush CreateBrush(System.Drawing.Color color1, System.Drawing.Color color2, System.Drawing.Rectangle bounds, BackgroundGradientMode mode)
@@ -1010,7 +1010,7 @@ namespace Janus.Windows.ButtonBar
 				case BackgroundGradientMode.Diagonal:
 					return new LinearGradientBrush(bounds, color1, color2, 45.0f);
 				case BackgroundGradientMode.DiagonalBackwards:
-					return new LinearGradientBrush(bounds, color1, color2, 225.0f);
+					return new LinearGradientBrush(bounds, color1, color2, 135.0f);
 				case BackgroundGradientMode.Horizontal:
 					return new LinearGradientBrush(bounds, color1, color2, 0.0f);
 				case BackgroundGradientMode.Vertical:

@@ -1138,7 +1138,7 @@ namespace Janus.Windows.TimeLine
                 case Janus.Windows.TimeLine.BackgroundGradientMode.Diagonal:
                     return new LinearGradientBrush(r, color, colorGradient, 45f);
                 case Janus.Windows.TimeLine.BackgroundGradientMode.DiagonalBackwards:
-                    return new LinearGradientBrush(r, color, colorGradient, 225f);
+                    return new LinearGradientBrush(r, color, colorGradient, 135f);
                 default:
                     return new SolidBrush(color);
             }
