@@ -382,21 +382,10 @@ namespace Janus.Windows.Common.Layouts
 						{
 							// A changed member is diffed further, keyed or not, so its changed
 							// children reach the increment.
-							if (key != null)
+							XmlNode newChildNode = CreateIXmlNode (parentNodeChild, childChildNode, newNode.OwnerDocument, true);
+							if (newChildNode != null)
 							{
-								XmlNode newChildNode = CreateIXmlNode (parentNodeChild, childChildNode, newNode.OwnerDocument, true);
-								if (newChildNode != null)
-								{
-									newNode.AppendChild(newChildNode);
-								}
-							}
-							else
-							{
-								XmlNode changedNode = CreateIXmlNode (parentNodeChild, childChildNode, newNode.OwnerDocument, true);
-								if (changedNode != null)
-								{
-									newNode.AppendChild(changedNode);
-								}
+								newNode.AppendChild(newChildNode);
 							}
 						}
 						else if (key != null)
