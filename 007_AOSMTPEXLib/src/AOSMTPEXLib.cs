@@ -29,7 +29,7 @@ namespace AOSMTPEXLib
 			// identifier on the container.
 			System.Guid _IMailEvents_Guid = new System.Guid(new byte[] {0xf0, 0xaf, 0x13, 0xa9, 0x1d, 0x74, 0x82, 0x43, 0x9c, 0x16, 0xf4, 0xf4, 0x06, 0x20, 0x4c, 0xed});
 			m_ConnectionPointContainer.FindConnectionPoint(ref _IMailEvents_Guid, out tmp);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmp;
+			m_ConnectionPoint = tmp;
 			// A fresh list each time, because the last remove sets the field to null.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		} // _IMailEvents_EventProvider.Init()
@@ -631,7 +631,7 @@ namespace AOSMTPEXLib
 			// must match what the container reports, or no connection point is found.
 			System.Guid _IFastSenderEvents_Guid = new System.Guid(new byte[] {0xa2, 0xa3, 0xab, 0x73, 0x77, 0x70, 0xb4, 0x4d, 0xbb, 0x7e, 0x62, 0xc1, 0x3c, 0xf1, 0x05, 0x86});
 			m_ConnectionPointContainer.FindConnectionPoint(ref _IFastSenderEvents_Guid, out tmp);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmp;
+			m_ConnectionPoint = tmp;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		} // _IFastSenderEvents_EventProvider.Init()
 
