@@ -50,24 +50,24 @@ namespace Janus.Windows.CalendarCombo
 		private void Init(Color highLightColor)
 		{
 			// A zero window handle opens the theme data without tying it to any window.
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
-			int color4 = JNSO.GetThemeSysColor(hTheme, 15);
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
+			int color4 = NativeMethods.GetThemeSysColor(hTheme, 15);
 			ButtonFace = ColorTranslator.FromOle(color4);
-			color4 = JNSO.GetThemeSysColor(hTheme, 18);
+			color4 = NativeMethods.GetThemeSysColor(hTheme, 18);
 			HighLight = highLightColor;
 			// color4 is reused as the output buffer, so if the call fails the previous system
 			// color value carries over into ThemeBorder.
-			JNSO.GetThemeColor(hTheme, 1, 1, 3822, ref color4);
+			NativeMethods.GetThemeColor(hTheme, 1, 1, 3822, ref color4);
 			ThemeBorder = ColorTranslator.FromOle(color4);
-			JNSO.GetThemeColor(hTheme, 1, 1, 3823, ref color4);
+			NativeMethods.GetThemeColor(hTheme, 1, 1, 3823, ref color4);
 			ThemeAccent = ColorTranslator.FromOle(color4);
 			LightColor = SystemColors.ControlLightLight;
 			DarkColor = SystemColors.ControlDark;
-			int num5 = JNSO.GetThemeSysColor(hTheme, 13);
+			int num5 = NativeMethods.GetThemeSysColor(hTheme, 13);
 			Color color5 = ColorTranslator.FromOle(num5);
 			// The handle is closed before the scheme is matched, because from here on only plain
 			// color values are used.
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			oliveTheme = false;
 			// One of three known system colors picks a matching gradient and selection set; any
 			// other value leaves those fields at their default empty color.
@@ -130,10 +130,10 @@ namespace Janus.Windows.CalendarCombo
 
 				if (ApplyThemedStyle())
 				{
-					IntPtr num = JNSO.OpenThemeData(IntPtr.Zero, "TOOLBAR");
-					int num5 = JNSO.GetThemeSysColor(num, 13);
+					IntPtr num = NativeMethods.OpenThemeData(IntPtr.Zero, "TOOLBAR");
+					int num5 = NativeMethods.GetThemeSysColor(num, 13);
 					Color color5 = ColorTranslator.FromOle(num5);
-					JNSO.CloseThemeData(ref num);
+					NativeMethods.CloseThemeData(ref num);
 					// The handle is cleared after closing so it is not reused.
 					num = IntPtr.Zero;
 					if (color5.R == 0x31 && color5.G == 0x6a && color5.B == 0xc5)
@@ -194,11 +194,11 @@ namespace Janus.Windows.CalendarCombo
 
 		private static bool ApplyThemedStyle()
 		{
-			int num = JNSO.GetThemeAppProperties();
+			int num = NativeMethods.GetThemeAppProperties();
 			// Bit 1 of the application theme properties enables visual styles for non-client
 			// areas; both that bit and an active app theme are required.
 			bool stupidComboStyle = (num & 1) != 0x0;
-			return stupidComboStyle && JNSO.IsAppThemed();
+			return stupidComboStyle && NativeMethods.IsAppThemed();
 		}
 
 		#region Dispose (Release pens, brushes and images)

@@ -23,7 +23,7 @@ namespace Janus.Windows.CalendarCombo
 		/// <returns>false if no theme data is available</returns>
 		public static bool DrawXPButtonEdge(Graphics graphics, Rectangle r, bool pressed)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
 
 			// A zero handle means visual styles are off, and the caller is told to draw without
 			// them.
@@ -36,12 +36,12 @@ namespace Janus.Windows.CalendarCombo
 			Color color = Color.Empty;
 			if (pressed)
 			{
-				JNSO.GetThemeColor(hTheme, 1, 1, 3801, ref color4);
+				NativeMethods.GetThemeColor(hTheme, 1, 1, 3801, ref color4);
 				color = ColorTranslator.FromOle(color4);
 			}
 			else
 			{
-				JNSO.GetThemeColor(hTheme, 1, 4, 3801, ref color4);
+				NativeMethods.GetThemeColor(hTheme, 1, 4, 3801, ref color4);
 				color = ColorTranslator.FromOle(color4);
 			}
 
@@ -57,7 +57,7 @@ namespace Janus.Windows.CalendarCombo
 			PaintHelper.DrawFlatBorder(graphics, pen, r);
 			pen.Dispose();
 			pen = null;
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 
@@ -66,7 +66,7 @@ namespace Janus.Windows.CalendarCombo
 		#region ButtonXP
 		public static bool DrawXPButtonEdge(Graphics graphics, Rectangle Rect, bool focused, bool pressed, bool enabled)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
@@ -75,7 +75,7 @@ namespace Janus.Windows.CalendarCombo
 			// must be released before any other Graphics call.
 			IntPtr hdc = graphics.GetHdc();
 
-			JNSO.RECT rect = JNSO.RECT.FromXYWH(Rect);
+			NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(Rect);
 			int iState = 1;
 
 			// The disabled state wins over pressed, and pressed wins over focused.
@@ -87,7 +87,7 @@ namespace Janus.Windows.CalendarCombo
 				iState = 2;
 
 			// The same rectangle is passed as the clip, so the theme never paints outside it.
-			JNSO.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
+			NativeMethods.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			protectedState.Assert();
@@ -100,20 +100,20 @@ namespace Janus.Windows.CalendarCombo
 			{
 				CodeAccessPermission.RevertAssert();
 			}
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 
 		public static bool DrawXPButtonFace(Graphics graphics, Rectangle Rect, bool focused, bool pressed, bool enabled)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr hdc = graphics.GetHdc();
 
-			JNSO.RECT rect = JNSO.RECT.FromXYWH(Rect);
+			NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(Rect);
 			int iState = 1;
 
 			if (!enabled)
@@ -123,7 +123,7 @@ namespace Janus.Windows.CalendarCombo
 			else if (focused)
 				iState = 2;
 
-			JNSO.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
+			NativeMethods.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			protectedState.Assert();
@@ -136,20 +136,20 @@ namespace Janus.Windows.CalendarCombo
 			{
 				CodeAccessPermission.RevertAssert();
 			}
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 
 		public static bool DrawXPRadioButton(Graphics graphics, Rectangle Rect, bool focused, bool pressed, bool enabled)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr hdc = graphics.GetHdc();
 
-			JNSO.RECT rect = JNSO.RECT.FromXYWH(Rect);
+			NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(Rect);
 			int iState = 1;
 
 			if (!enabled)
@@ -159,7 +159,7 @@ namespace Janus.Windows.CalendarCombo
 			else if (focused)
 				iState = 2;
 
-			JNSO.DrawThemeBackground(hTheme, hdc, 2, iState, rect, rect);
+			NativeMethods.DrawThemeBackground(hTheme, hdc, 2, iState, rect, rect);
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			protectedState.Assert();
@@ -172,20 +172,20 @@ namespace Janus.Windows.CalendarCombo
 			{
 				CodeAccessPermission.RevertAssert();
 			}
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 
 		public static bool DrawXPComboButton(Graphics graphics, Rectangle Rect, bool focused, bool pressed, bool selected, bool enabled)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "TOOLBAR");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "TOOLBAR");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr hdc = graphics.GetHdc();
 
-			JNSO.RECT rect = JNSO.RECT.FromXYWH(Rect);
+			NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(Rect);
 			int iState;
 
 			// Selected states use their own run of state numbers, five to eight, parallel to the
@@ -210,7 +210,7 @@ namespace Janus.Windows.CalendarCombo
 			else
 				iState = 1;
 
-			JNSO.DrawThemeBackground(hTheme, hdc, 3, iState, rect, rect);
+			NativeMethods.DrawThemeBackground(hTheme, hdc, 3, iState, rect, rect);
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			protectedState.Assert();
@@ -223,20 +223,20 @@ namespace Janus.Windows.CalendarCombo
 			{
 				CodeAccessPermission.RevertAssert();
 			}
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 
 		public static bool DrawXPButtonText(Graphics graphics, Rectangle Rect, Font font, string text, bool pressed, bool disabled)
 		{
-			IntPtr hTheme = JNSO.OpenThemeData(IntPtr.Zero, "BUTTON");
+			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
 
 			if (hTheme == IntPtr.Zero)
 				return false;
 
 			IntPtr hdc = graphics.GetHdc();
 
-			JNSO.RECT rect = JNSO.RECT.FromXYWH(Rect);
+			NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(Rect);
 			int iState = 1;
 
 			if (disabled)
@@ -244,7 +244,7 @@ namespace Janus.Windows.CalendarCombo
 			else if (pressed)
 				iState = 3;
 
-			JNSO.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
+			NativeMethods.DrawThemeBackground(hTheme, hdc, 1, iState, rect, rect);
 
 			if (text != null && text.Length > 0)
 			{
@@ -253,14 +253,14 @@ namespace Janus.Windows.CalendarCombo
 				// GDI font handle is made and selected for it.
 				IntPtr ptr = font.ToHfont();
 
-				IntPtr num = JNSO.SelectObject(hdc, ptr);
+				IntPtr num = NativeMethods.SelectObject(hdc, ptr);
 				int num4 = 0x25;
 
-				JNSO.DrawThemeText(hTheme, hdc, 1, iState, text, text.Length, num4, 0, rect);
+				NativeMethods.DrawThemeText(hTheme, hdc, 1, iState, text, text.Length, num4, 0, rect);
 				// The old font is selected back before the new one is deleted; deleting a handle
 				// still selected in the context would fail.
-				JNSO.SelectObject(hdc, num);
-				JNSO.DeleteObject(ptr);
+				NativeMethods.SelectObject(hdc, num);
+				NativeMethods.DeleteObject(ptr);
 			}
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
@@ -274,7 +274,7 @@ namespace Janus.Windows.CalendarCombo
 			{
 				CodeAccessPermission.RevertAssert();
 			}
-			JNSO.CloseThemeData(ref hTheme);
+			NativeMethods.CloseThemeData(ref hTheme);
 			return true;
 		}
 		#endregion

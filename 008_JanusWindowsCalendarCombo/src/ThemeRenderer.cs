@@ -58,7 +58,7 @@ namespace Janus.Windows.CalendarCombo
 			IntPtr hTheme;
 			try
 			{
-				hTheme = JNSO.OpenThemeData(IntPtr.Zero, themeClass);
+				hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, themeClass);
 			}
 			catch (Exception)
 			{
@@ -69,13 +69,13 @@ namespace Janus.Windows.CalendarCombo
 			IntPtr hdc = graphics.GetHdc();
 			try
 			{
-				JNSO.RECT rect = JNSO.RECT.FromXYWH(bounds);
-				JNSO.DrawThemeBackground(hTheme, hdc, part, state, rect, rect);
+				NativeMethods.RECT rect = NativeMethods.RECT.FromXYWH(bounds);
+				NativeMethods.DrawThemeBackground(hTheme, hdc, part, state, rect, rect);
 			}
 			finally
 			{
 				graphics.ReleaseHdc(hdc);
-				JNSO.CloseThemeData(ref hTheme);
+				NativeMethods.CloseThemeData(ref hTheme);
 			}
 			return true;
 		}

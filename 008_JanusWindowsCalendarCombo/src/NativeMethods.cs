@@ -10,7 +10,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Skips the runtime security stack walk on each native call made through these declarations.
 	/// </summary>
 	[System.Security.SuppressUnmanagedCodeSecurity()]
-	internal class JNSO
+	internal class NativeMethods
 	{
 		#region DllImports
 		/// <summary>
