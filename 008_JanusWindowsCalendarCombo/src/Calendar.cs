@@ -43,7 +43,7 @@ namespace Janus.Windows.CalendarCombo
 		// Lápiz para dibujar las líneas
 		Pen customPen;
 		// estilo de control que maneja el mouse
-		JNSP dropDownVisualStyle;
+		Office2003Painter dropDownVisualStyle;
         Font commonBoldcustomFont;
 		// Determina como la primera semana al comenzar el año es calculada
 		CalendarWeekRule weekRule;
@@ -519,7 +519,7 @@ namespace Janus.Windows.CalendarCombo
 					{
 						if (this.ShowHeader)
 						{
-                            dropDownVisualStyle = new JNSP(this.HeaderFormatStyle.ForeColor);
+                            dropDownVisualStyle = new Office2003Painter(this.HeaderFormatStyle.ForeColor);
 							this.dropDownControl.hostColor = dropDownVisualStyle.HeadBackColor;
 							dropDownVisualStyle.Dispose();
 							dropDownVisualStyle = null;
@@ -616,7 +616,7 @@ namespace Janus.Windows.CalendarCombo
             {
 				if (this.dropDownVisualStyle == null)
 				{
-                    this.dropDownVisualStyle = new JNSP(this.HeaderFormatStyle.ForeColor);
+                    this.dropDownVisualStyle = new Office2003Painter(this.HeaderFormatStyle.ForeColor);
 				}
 
 				if (VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
@@ -758,7 +758,7 @@ namespace Janus.Windows.CalendarCombo
 
 				// ShowHeader is set from the style on every paint. Its setter runs a full relayout
 				// only when the value actually changes.
-				if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+				if(this.showArrowButton && Office2003Painter.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 				{
 					this.ShowHeader = true;
 				}
@@ -806,7 +806,7 @@ namespace Janus.Windows.CalendarCombo
                     }
                     else if (dropDownVisualStyle == null)
                     {
-                        dropDownVisualStyle = new JNSP(this.HeaderFormatStyle.ForeColor);
+                        dropDownVisualStyle = new Office2003Painter(this.HeaderFormatStyle.ForeColor);
                     }
 
 					for(int j=0;j<columns;j++)
@@ -887,7 +887,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 
 				if(this.upScrollbarShape.bounds!=Rectangle.Empty)
-					if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+					if(this.showArrowButton && Office2003Painter.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
@@ -907,7 +907,7 @@ namespace Janus.Windows.CalendarCombo
 															RightToLeft == RightToLeft.Yes);
 
 				if(this.downScrollbarShape.bounds!=Rectangle.Empty)
-					if(this.showArrowButton && JNSP.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
+					if(this.showArrowButton && Office2003Painter.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{

@@ -759,12 +759,12 @@ namespace Janus.Windows.CalendarCombo
 		}
 
 		
-		JNSP officeColors=null;
-		JNSP GetOfficeColors()
+		Office2003Painter officeColors=null;
+		Office2003Painter GetOfficeColors()
 		{
 			if(officeColors==null)
 			{
-				officeColors=new JNSP(Color.Empty);
+				officeColors=new Office2003Painter(Color.Empty);
 			}
 			return officeColors;
 		}
@@ -824,7 +824,7 @@ namespace Janus.Windows.CalendarCombo
 			Brush f;
 			// Theme availability is rechecked on every paint. A change invalidates again, so one
 			// extra repaint follows.
-			this.SetUseThemes(JNSP.IsSoftBlueTheme(this.VisualStyle==VisualStyle.Office2003));
+			this.SetUseThemes(Office2003Painter.IsSoftBlueTheme(this.VisualStyle==VisualStyle.Office2003));
 			if (Enabled)
 			{
 				f=new SolidBrush(BackColor);

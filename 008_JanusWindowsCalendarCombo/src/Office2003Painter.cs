@@ -12,7 +12,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Color scheme and cached pens for drawing buttons and selections. Pens and brushes are
 	/// created lazily and must be released with Dispose.
 	/// </summary>
-	internal partial class JNSP
+	internal partial class Office2003Painter
 	{
 		internal Color CommonLeftColor;
 		internal Color SelectionBorder;
@@ -40,7 +40,7 @@ namespace Janus.Windows.CalendarCombo
 		Pen darkGrayPen;
 		Brush textBrush;
 
-		public JNSP(Color highLightColor)
+		public Office2003Painter(Color highLightColor)
 		{
 			Init(highLightColor);
 		}
@@ -204,7 +204,7 @@ namespace Janus.Windows.CalendarCombo
 		#region Dispose (Release pens, brushes and images)
 
 		// Summary:
-		//     Releases the pens and brushes used by the JNSP.
+		//     Releases the pens and brushes used by the Office2003Painter.
 		public void Dispose()
 		{
 			// Each pen is nulled after disposal so that its getter can recreate it; the object

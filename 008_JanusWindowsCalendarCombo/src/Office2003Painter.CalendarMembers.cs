@@ -7,7 +7,7 @@ namespace Janus.Windows.CalendarCombo
 	/// The members the Calendar and the CalendarCombo call on the Office 2003 colors and painter,
 	/// handed on to the colors, pens and drawing the class holds.
 	/// </summary>
-	internal partial class JNSP
+	internal partial class Office2003Painter
 	{
 		internal Color HeadBackColor
 		{
