@@ -897,7 +897,7 @@ namespace Janus.Windows.CalendarCombo
 						}
 						else
 						{
-							JNSQ.DrawShape(graphics, this.upScrollbarShape.bounds, this.HeaderFont, this.dayLeftMonth,this.upScrollbarShape.BackColor,this.upScrollbarShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.upScrollbarShape.bounds, this.HeaderFont, this.dayLeftMonth,this.upScrollbarShape.BackColor,this.upScrollbarShape.BackColor2);
 						}
 					}
 					else
@@ -916,7 +916,7 @@ namespace Janus.Windows.CalendarCombo
 						}
 						else
 						{
-							JNSQ.DrawShape(graphics, this.downScrollbarShape.bounds, this.HeaderFont, this.DayRightMonth,this.downScrollbarShape.BackColor,this.downScrollbarShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.downScrollbarShape.bounds, this.HeaderFont, this.DayRightMonth,this.downScrollbarShape.BackColor,this.downScrollbarShape.BackColor2);
 						}
 					}
 					else

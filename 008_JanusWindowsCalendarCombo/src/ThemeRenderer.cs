@@ -12,7 +12,7 @@ namespace Janus.Windows.CalendarCombo
 	{
 		internal static bool DrawBorder(Graphics graphics, Rectangle bounds, bool enabled)
 		{
-			return JNSQ.DrawXPButtonEdge(graphics, bounds, enabled);
+			return XPButtonPainter.DrawXPButtonEdge(graphics, bounds, enabled);
 		}
 
 		internal static bool DrawDropDownButton(Graphics graphics, Rectangle bounds, bool hot, bool pressed, bool enabled)

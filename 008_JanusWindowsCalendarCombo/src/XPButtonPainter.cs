@@ -12,7 +12,7 @@ namespace Janus.Windows.CalendarCombo
 	/// Native visual style drawing for buttons. Each method returns false when no theme data is
 	/// available, so the caller can fall back to plain drawing.
 	/// </summary>
-	internal class JNSQ
+	internal class XPButtonPainter
 	{
 		/// <summary>
 		/// Draw edge for button using XP theme calls
