@@ -175,7 +175,7 @@ namespace Janus.Windows.CalendarCombo
 
         private MonthSelector CreateDropDownControlCore()
         {
-            return new JNSS();
+            return new PopupMonthSelector();
         }
 
         [Description("The font of the text displayed in the header by the Calendar."), Localizable(true)]

@@ -9,7 +9,7 @@ namespace Janus.Windows.CalendarCombo
 	/// The month list a Calendar drops from a month header: a MonthSelector shown in a borderless
 	/// top-level window over the header, three months above it and three below.
 	/// </summary>
-	internal class JNSS : MonthSelector
+	internal class PopupMonthSelector : MonthSelector
 	{
 		private PopupHost host;
 
