@@ -17,7 +17,7 @@ namespace Janus.Windows.CalendarCombo
 		/// Owner that is told of every change; it may be null, and then changes are not passed on
 		/// and flat borders fall back to the system dark pen.
 		/// </summary>
-		internal IControlStyleOwner jb;
+		internal IControlStyleOwner owner;
 		private Brush controlTextBrush;
 		private Pen controlTextPen;
 		private Pen hoverBorderPen;
@@ -38,7 +38,7 @@ namespace Janus.Windows.CalendarCombo
 		private CalendarFormatStyle pressedFormatStyle = null;
 		internal ControlStyle(IControlStyleOwner owner) : base()
 		{
-			this.jb = owner;
+			this.owner = owner;
 		}
 
 		internal void DisposeResources()
@@ -65,8 +65,8 @@ namespace Janus.Windows.CalendarCombo
 
 		private void OnChanged()
 		{
-			if (this.jb != null)
-				this.jb.OnControlStyleChanged();
+			if (this.owner != null)
+				this.owner.OnControlStyleChanged();
 		}
 
 		/// <summary>
@@ -443,8 +443,8 @@ namespace Janus.Windows.CalendarCombo
 		{
 			if (pen == null)
 			{
-				if (this.jb != null)					
-					pen = this.jb.FlatBorderPen;
+				if (this.owner != null)					
+					pen = this.owner.FlatBorderPen;
 				else
 					pen = SystemPens.ControlDark;
 			}

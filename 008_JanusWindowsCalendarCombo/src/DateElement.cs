@@ -171,7 +171,7 @@ namespace Janus.Windows.CalendarCombo
 
 		public void DrawRightAligned(Graphics g,Font font,int left,int top,int width,DateTime date)
 		{
-			b(g, font, left, top, width, date);
+			Draw(g, font, left, top, width, date);
 			// After drawing, Bounds is shifted left by its own width.
 			Bounds.X -= Bounds.Width;
 		}

@@ -109,7 +109,7 @@ namespace Janus.Windows.CalendarCombo
 			Pen pen = null;
 			if (borderStyle == BorderStyle.Flat)
 			{
-				if (style.jb == null)
+				if (style.owner == null)
 				{
 					pen = new Pen(dark);
 					clientRectangle = PaintHelper.DrawFlatBorder(graphics, pen, clientRectangle);
@@ -117,7 +117,7 @@ namespace Janus.Windows.CalendarCombo
 					pen = null;
 				}
 				else
-					clientRectangle = PaintHelper.DrawFlatBorder(graphics, style.jb.FlatBorderPen, clientRectangle);
+					clientRectangle = PaintHelper.DrawFlatBorder(graphics, style.owner.FlatBorderPen, clientRectangle);
 				return clientRectangle;
 			}
 			// Top overhang.
