@@ -208,7 +208,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 // The fonts are compared by reference. A different Font object with equal settings
                 // still triggers a full relayout.
-                if ((object)this.headerFont != (object)value)
+                if (this.headerFont != value)
                 {
                     this.headerFont = value;
                     this.ComputeCalendarRectangle();
@@ -313,7 +313,7 @@ namespace Janus.Windows.CalendarCombo
             // A release over the Today or clear button counts as a click only when the pointer is
             // still inside that button. Both branches return, so a day click is not processed as
             // well.
-            if ((object)this.underMouseScrollbarShape == (object)this.upScrollbarShape)
+            if (this.underMouseScrollbarShape == this.upScrollbarShape)
             {
                 if (this.upScrollbarShape.bounds.Contains(e.X, e.Y))
                     this.OnUpScrollbarActionClick();
@@ -322,7 +322,7 @@ namespace Janus.Windows.CalendarCombo
                 this.SetUnderMouseScrollbarShape(null);
                 return;
             }
-            else if ((object)this.underMouseScrollbarShape == (object)this.downScrollbarShape)
+            else if (this.underMouseScrollbarShape == this.downScrollbarShape)
             {
                 if (this.downScrollbarShape.bounds.Contains(e.X, e.Y))
                     this.OnDownScrollbarActionClick();
@@ -438,7 +438,7 @@ namespace Janus.Windows.CalendarCombo
 
 			if(mouseOverShape!=null)
 			{				
-				if((object)mouseOverShape!=(object)this.mouseOverShape)
+				if(mouseOverShape!=this.mouseOverShape)
 				{
 					this.SetMouseOverShape(mouseOverShape);
 				}
@@ -1250,7 +1250,7 @@ namespace Janus.Windows.CalendarCombo
                         rectangle = day.Bounds;
 
                         RectangleF rectangle2 = rectangle;
-						rectangle2.X = (float)ownerShape.GetLabelBounds().X;
+						rectangle2.X = ownerShape.GetLabelBounds().X;
 						graphics.DrawString(weekNumber.ToString(),
 												this.CommonBoldedCustomFont,
 												this.customBrush, rectangle2, format);

@@ -2520,7 +2520,7 @@ namespace Janus.Windows.CalendarCombo
 
 		protected virtual void OnCheckedChanged(EventArgs e)
 		{
-			if((object)CheckedChanged!=null)
+			if(CheckedChanged!=null)
 				CheckedChanged(this,e);
 		}
 
@@ -2706,7 +2706,7 @@ namespace Janus.Windows.CalendarCombo
 		
 		protected virtual void OnValueChanged(EventArgs e)
 		{
-            if ((object)ValueChanged != null)
+            if (ValueChanged != null)
             {
                 ValueChanged(this, e);
             }

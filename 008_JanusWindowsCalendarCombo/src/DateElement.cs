@@ -236,11 +236,11 @@ namespace Janus.Windows.CalendarCombo
 				case  PortionType.Hour12:
 					if(hour < 12)
 					{
-                        hour += (int)delta.Hours;
+                        hour += delta.Hours;
 					}
 					else
 					{
-						hour += (int)delta.Hours;
+						hour += delta.Hours;
 						// In the afternoon, stepping past 23 goes to 0 instead of wrapping by 24.
 						if(hour > 23)
 						{
@@ -249,14 +249,14 @@ namespace Janus.Windows.CalendarCombo
 					}
 					break;
 				case  PortionType.Hour24:
-					hour += (int)delta.Hours;
+					hour += delta.Hours;
 					if(hour > 23)
 					{
 						hour -= 24;
 					}
 					break;
 				case  PortionType.Minute:
-					minute += (int)delta.Minutes;
+					minute += delta.Minutes;
 					if(minute > 59)
 					{
 						minute -= 60;
@@ -265,21 +265,21 @@ namespace Janus.Windows.CalendarCombo
 				case PortionType.Month:
 				case PortionType.MonthAbbreviated:
 				case PortionType.MonthName:
-					month += (int)delta.Months;
+					month += delta.Months;
 					if(month > DateTimeFormatInfo.CurrentInfo.Calendar.GetMonthsInYear(year) )
 					{
 						month -= DateTimeFormatInfo.CurrentInfo.Calendar.GetMonthsInYear(year);
 					}
 					break;
 				case  PortionType.Second:
-					second += (int)delta.Seconds;
+					second += delta.Seconds;
 					if(second > 59)
 					{
 						second -= 60;
 					}
 					break;
 				case  PortionType.Year:
-					year += (int)delta.Years;
+					year += delta.Years;
 					if(year > maxDate.Year)
 					{
 						year = maxDate.Year;
@@ -332,7 +332,7 @@ namespace Janus.Windows.CalendarCombo
 			case  PortionType.Hour12:
 				if(hour < 12)
 				{
-					hour -= (int)delta.Hours;
+					hour -= delta.Hours;
 					if(hour < 0)
 					{
 						hour += 24;
@@ -340,7 +340,7 @@ namespace Janus.Windows.CalendarCombo
 				}
 				else
 				{
-					hour -= (int)delta.Hours;
+					hour -= delta.Hours;
 					if(hour < 0)
 					{
 						// In the afternoon, going below 0 adds 12, not 24.
@@ -349,14 +349,14 @@ namespace Janus.Windows.CalendarCombo
 				}
 				break;
 			case  PortionType.Hour24:
-				hour = hour - (int)delta.Hours;
+				hour = hour - delta.Hours;
 				if(hour < 0)
 				{
 					hour += 24;
 				}
 				break;
 			case  PortionType.Minute:
-				minute -= (int)delta.Minutes;
+				minute -= delta.Minutes;
 				if(minute < 0)
 				{
 					minute += 60;
@@ -365,21 +365,21 @@ namespace Janus.Windows.CalendarCombo
 			case PortionType.Month:
 			case PortionType.MonthAbbreviated:
 			case PortionType.MonthName:
-				month-=(int)delta.Months;
+				month-=delta.Months;
 				if(month < 1)
 				{
 					month += 12;
 				}
 				break;
 			case  PortionType.Second:
-				second -= (int)delta.Seconds;
+				second -= delta.Seconds;
 				if(second < 0)
 				{
 					second+=60;
 				}
 				break;
 			case  PortionType.Year:
-				year-=(int)delta.Years;
+				year-=delta.Years;
 				if(year < minYear.Year)
 				{
 					year = minYear.Year;
