@@ -197,8 +197,8 @@ namespace Janus.Windows.CalendarCombo
 			int num = NativeMethods.GetThemeAppProperties();
 			// Bit 1 of the application theme properties enables visual styles for non-client
 			// areas; both that bit and an active app theme are required.
-			bool stupidComboStyle = (num & 1) != 0x0;
-			return stupidComboStyle && NativeMethods.IsAppThemed();
+			bool nonClientThemed = (num & 1) != 0x0;
+			return nonClientThemed && NativeMethods.IsAppThemed();
 		}
 
 		#region Dispose (Release pens, brushes and images)
