@@ -399,7 +399,7 @@ namespace Janus.Windows.TimeLine.Design
 				a.Add(new ObjectName(null, LBNS.EmptyArrayString));
 				foreach (TimeLineField f in fields)
 				{
-					// Without a DisplayMember the caption comes from JNSAG; otherwise it is the
+					// Without a DisplayMember the caption comes from Utilities; otherwise it is the
 					// named TimeLineField property, converted to a string.
 					if (flat == null)
 					{
