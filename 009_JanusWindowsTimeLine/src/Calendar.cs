@@ -3196,7 +3196,7 @@ namespace Janus.Windows.TimeLine
 
 			this.dropForm = new DropDownForm();
 
-			this.dropForm.DeactivateHandler = new JNSAB(UnDrop);
+			this.dropForm.DeactivateHandler = new DropDownDeactivateHandler(UnDrop);
 			this.dropOwner = owner;
 			this.ComputeSizes();
 			this.ComputeDroppedControlSize();

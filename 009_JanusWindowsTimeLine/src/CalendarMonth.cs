@@ -632,7 +632,7 @@ namespace Janus.Windows.TimeLine
             base.Size = calendarSize;
             this.shownDate = defaultDate.AddMonths(-3);
             this.myFormWin = new DropDownForm();
-            this.myFormWin.DeactivateHandler = new JNSAB(this.UnDrop);
+            this.myFormWin.DeactivateHandler = new DropDownDeactivateHandler(this.UnDrop);
             this.myFormWin.Controls.Add(this);
             base.Dock = DockStyle.Fill;
             base.Location = new Point(0, 0);

@@ -23,5 +23,5 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Carries only a cancel flag, in the same shape as JNSAC.OnDropListHide.
 	/// </summary>
-	internal delegate void JNSAB(bool cancel);
+	internal delegate void DropDownDeactivateHandler(bool cancel);
 }

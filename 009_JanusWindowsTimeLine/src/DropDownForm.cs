@@ -7,7 +7,7 @@ namespace Janus.Windows.TimeLine {
 /// caller.
 /// </summary>
 internal class DropDownForm : Form {
-  public JNSAB DeactivateHandler;
+  public DropDownDeactivateHandler DeactivateHandler;
   public DropDownForm() {
     this.InitializeComponent();
   }

@@ -46,7 +46,7 @@ namespace Janus.Windows.TimeLine
 		TimeLine TimeLine { get; }
 	}
 
-	internal interface JNSH
+	internal interface IScrollbarClient
 	{
 		Pen FlatBorderPen { get; }
 

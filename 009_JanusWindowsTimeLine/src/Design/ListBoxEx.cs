@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine.Design
     /// <summary>
     /// Lightweight float ListBox.
     /// </summary>
-    internal class ListBoxEx : Control, JNSH
+    internal class ListBoxEx : Control, IScrollbarClient
     {
         /// <summary>
         /// A single-line list box: it paints only the selected item next to a drop arrow, and lists
@@ -36,12 +36,12 @@ namespace Janus.Windows.TimeLine.Design
             get { return _scrollbarStyle; }
         }
 
-        System.Drawing.Pen JNSH.FlatBorderPen
+        System.Drawing.Pen IScrollbarClient.FlatBorderPen
         {
             get { return SystemPens.ControlDark; }
         }
 
-        void JNSH.OnControlStyleChanged()
+        void IScrollbarClient.OnControlStyleChanged()
         {
             this.Invalidate();
         }
