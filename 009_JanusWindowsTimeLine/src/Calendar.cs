@@ -85,15 +85,15 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private DateTime maxDate = DateTime.MinValue.AddMonths(1);
 		private ScrollBarStyle scrollBarStyle;
-		private JNSAC dropOwner;
+		private IDropListOwner dropOwner;
 		private DropDownForm dropForm;
 		internal bool platformSupported;
 		private bool terminating;
 		private Rectangle savedBounds;
-		private JNSO indexTodayText = new JNSO();
-		private JNSO indexClearText = new JNSO();
-		private JNSO currentButton;
-		private JNSO pressedButton;
+		private CalendarButton indexTodayText = new CalendarButton();
+		private CalendarButton indexClearText = new CalendarButton();
+		private CalendarButton currentButton;
+		private CalendarButton pressedButton;
 		internal bool dropped;
 		private string todayText;
 		private string clearText;
@@ -106,7 +106,7 @@ namespace Janus.Windows.TimeLine
 
 		/// <summary>
 		/// The drop-down calendar of a TimeLine (made by its CreateDropDownCalendar, directly or as
-		/// the JNSAP that drops itself): paints itself, keeps the auto-scroll timer of its month
+		/// the PopupCalendar that drops itself): paints itself, keeps the auto-scroll timer of its month
 		/// arrows and the month list it drops.
 		/// </summary>
 		internal Calendar(TimeLine timeLine) : this()
@@ -337,7 +337,7 @@ namespace Janus.Windows.TimeLine
 
 		private MonthScroller CreateOffice12Style()
 		{
-			return new JNSAQ();
+			return new PopupMonthList();
 		}
 
 		#region Override Font
@@ -756,7 +756,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private JNSO GetButtonAt( int x, int y )
+		private CalendarButton GetButtonAt( int x, int y )
 		{
 			if ( this.indexTodayText.a( x, y ) )
 			{
@@ -3185,10 +3185,10 @@ namespace Janus.Windows.TimeLine
 		/// <param name="owner"></param>
 		protected internal virtual void Drop(Rectangle rect, object owner )
 		{
-			Drop(rect, (JNSAC)owner);
+			Drop(rect, (IDropListOwner)owner);
 		}
 
-		private void Drop(Rectangle rect, JNSAC owner)
+		private void Drop(Rectangle rect, IDropListOwner owner)
 		{
 			this.Cursor = Cursors.Arrow;
 
@@ -3395,7 +3395,7 @@ namespace Janus.Windows.TimeLine
 		}
 
 		
-		private JNSO CurrentButton
+		private CalendarButton CurrentButton
 		{
 			get
 			{
@@ -3422,7 +3422,7 @@ namespace Janus.Windows.TimeLine
 		
 
 		#region PressedButton
-		private JNSO PressedButton
+		private CalendarButton PressedButton
 		{
 			get
 			{

@@ -21,7 +21,7 @@ namespace Janus.Windows.TimeLine
 	public delegate void ValidatingItemTextEventHandler(object sender, ValidatingItemTextEventArgs e);
 
 	/// <summary>
-	/// Carries only a cancel flag, in the same shape as JNSAC.OnDropListHide.
+	/// Carries only a cancel flag, in the same shape as IDropListOwner.OnDropListHide.
 	/// </summary>
 	internal delegate void DropDownDeactivateHandler(bool cancel);
 }

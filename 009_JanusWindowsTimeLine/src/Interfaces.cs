@@ -26,12 +26,12 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Called when a drop-down list closes. cancel tells whether the choice is discarded.
 	/// </summary>
-	internal interface JNSAC
+	internal interface IDropListOwner
 	{
 		void OnDropListHide(bool cancel);
 	}
 
-	internal interface JNSAK
+	internal interface IHourRangeOwner
 	{
 		TimeLine TimeLine { get; }
 

@@ -21,7 +21,7 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// A TimeLine control
 	/// </summary>
-	public partial class TimeLine : ScrollableBase, JNSAA, JNSAK, JNSAC, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+	public partial class TimeLine : ScrollableBase, JNSAA, IHourRangeOwner, IDropListOwner, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
 	{
 		#region Public Properties
 
@@ -646,7 +646,7 @@ namespace Janus.Windows.TimeLine
 				rowsInvalid = false;
 			}
 			int W = 0;
-			JNST wUnavailable = new JNST();
+			ItemLaneCollection wUnavailable = new ItemLaneCollection();
 			float pixelsPerInterval = ((float)intervalWidth);
 			StringFormat stringFormat = new StringFormat();
 			stringFormat.LineAlignment = StringAlignment.Center;
@@ -684,7 +684,7 @@ namespace Janus.Windows.TimeLine
 					// Each lane holds its right edge in intervals. The item goes into the first
 					// lane that ends at or before its left edge. With a row header, the first lane
 					// always takes it, so every item shares one lane.
-					foreach (JNSS item in wUnavailable)
+					foreach (ItemLane item in wUnavailable)
 					{
 						if ((processGroupAsRowHeader || item.a() <= leftCoordinate))
 						{
@@ -714,7 +714,7 @@ namespace Janus.Windows.TimeLine
 							TimeLineGroupRow jCourse = dt.GroupRow;
 							jZw.GroupRow = jCourse;
 						}
-						JNSS Dn = wUnavailable.a();
+						ItemLane Dn = wUnavailable.a();
 						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
 						Dn.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
 						record2.RealDuration = rightCoordinate;

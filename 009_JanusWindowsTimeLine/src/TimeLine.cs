@@ -21,8 +21,8 @@ namespace Janus.Windows.TimeLine
     public partial class TimeLine :
         ScrollableBase,
         JNSAA,
-        JNSAK,
-        JNSAC,
+        IHourRangeOwner,
+        IDropListOwner,
         JNSAL,
         ISupportInitialize,
         IJanusXmlLayoutsSupport,
@@ -994,7 +994,7 @@ namespace Janus.Windows.TimeLine
 
         #region IJanusTimeLine interface
 
-        TimeLine JNSAK.TimeLine
+        TimeLine IHourRangeOwner.TimeLine
         {
             get
             {
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        void JNSAK.InvalidateWorkingTime()
+        void IHourRangeOwner.InvalidateWorkingTime()
         {
             base.Invalidate();
         }
@@ -1010,7 +1010,7 @@ namespace Janus.Windows.TimeLine
         #endregion
 
         /// <summary>
-        /// The UnmanagedCode assert covers only the creation of the JNSAP calendar. If that
+        /// The UnmanagedCode assert covers only the creation of the PopupCalendar calendar. If that
         /// creation raises SecurityException, a plain Calendar is returned instead.
         /// </summary>
         private Calendar CreateDropDownCalendar()
@@ -1045,7 +1045,7 @@ namespace Janus.Windows.TimeLine
 
         private Calendar CreateTrustedCalendar()
         {
-            return new JNSAP(this);
+            return new PopupCalendar(this);
         }
 
         TimeLine JNSAA.TimeLine
@@ -1056,9 +1056,9 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        #region JNSAC interface
+        #region IDropListOwner interface
 
-        void JNSAC.OnDropListHide(bool cancel)
+        void IDropListOwner.OnDropListHide(bool cancel)
         {
             this.DropDownCalendar_CloseUp(cancel);
         }

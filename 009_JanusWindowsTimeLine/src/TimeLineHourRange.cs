@@ -290,7 +290,7 @@ namespace Janus.Windows.TimeLine
 
 #region Internal members
 		internal int index = -1;
-		internal JNSAK owner;
+		internal IHourRangeOwner owner;
 
 		/// <summary>
 		/// Any change that moves or reclassifies the range asks the owner to recompute its working

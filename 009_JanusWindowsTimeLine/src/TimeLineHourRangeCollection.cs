@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
 	{
 		#region Private members
 
-		private JNSAK owner = null;
+		private IHourRangeOwner owner = null;
 
 		#endregion
 
@@ -96,7 +96,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Initializes a new instance of <see cref="TimeLineHourRangeCollection"/> class.
 		/// </summary>
-		internal TimeLineHourRangeCollection(JNSAK owner)
+		internal TimeLineHourRangeCollection(IHourRangeOwner owner)
 		{
 			this.owner = owner;
 		}

@@ -304,7 +304,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			Janus.Windows.TimeLine.JNSAM comparer = new JNSAM();
+			Janus.Windows.TimeLine.TimeLineItemComparer comparer = new TimeLineItemComparer();
 			selectedItems.Sort(comparer);
 
 			return selectedItems;
@@ -520,9 +520,9 @@ namespace Janus.Windows.TimeLine
 	/// Orders items by start date, then by time of day, then by longer duration first, then by
 	/// text, then by index. A null on either side compares equal to anything.
 	/// </summary>
-	internal class JNSAM : IComparer
+	internal class TimeLineItemComparer : IComparer
 	{
-		internal JNSAM()
+		internal TimeLineItemComparer()
 		{
 		}
 

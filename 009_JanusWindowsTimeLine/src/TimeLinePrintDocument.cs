@@ -994,7 +994,7 @@ namespace Janus.Windows.TimeLine
         private void AddItemRows(Janus.Windows.TimeLine.Internal.RowNodeCollection nodes, System.Drawing.Graphics g, Janus.Windows.TimeLine.Internal.RowInfo parent, int level)
         {
             int rowCount = 0;
-            Janus.Windows.TimeLine.Internal.JNST lanes = new JNST();
+            Janus.Windows.TimeLine.Internal.ItemLaneCollection lanes = new ItemLaneCollection();
             float width = intervalWidth;
             StringFormat format = new StringFormat();
             format.LineAlignment = StringAlignment.Center;
@@ -1042,7 +1042,7 @@ namespace Janus.Windows.TimeLine
                         label = timeLine.GenerateItemText(item);
                     }
                     bool needsNewRow = true;
-                    foreach (Janus.Windows.TimeLine.Internal.JNSS lane in lanes)
+                    foreach (Janus.Windows.TimeLine.Internal.ItemLane lane in lanes)
                     {
                         if (singleRow || lane.a() <= position)
                         {
@@ -1072,7 +1072,7 @@ namespace Janus.Windows.TimeLine
                             TimeLineGroupRow groupRow = timeLine.GetGroupRow(parent.Node.Item, level, parent.Parent);
                             newRow.GroupRow = groupRow;
                         }
-                        JNSS newLane = lanes.a();
+                        ItemLane newLane = lanes.a();
                         duration = timeLine.DateTimeToPixelX(startTime, endTime);
                         newLane.a(position + timeLine.MeasureString(g, label, item, format, style) / width);
                         item.RealDuration = duration;

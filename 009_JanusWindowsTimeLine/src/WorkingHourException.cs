@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
 	[
 	TypeConverter(typeof(Janus.Windows.TimeLine.Design.ExceptionConverter))	
 	]
-	public partial class WorkingHourException : JNSAK, IJanusXmlLayoutsSupport
+	public partial class WorkingHourException : IHourRangeOwner, IJanusXmlLayoutsSupport
 	{
 		DateRange dateRangeValue;
 		TimeLineHourRange hourRangeValue = null;
@@ -117,7 +117,7 @@ namespace Janus.Windows.TimeLine
 				collection.OnCollectionChanged();
 		}
 
-		TimeLine JNSAK.TimeLine
+		TimeLine IHourRangeOwner.TimeLine
 		{
 			get
 			{
@@ -125,7 +125,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		void JNSAK.InvalidateWorkingTime()
+		void IHourRangeOwner.InvalidateWorkingTime()
 		{
 			if (this.TimeLine != null)
 				this.TimeLine.Invalidate();

@@ -5,13 +5,13 @@ using System.Drawing;
 namespace Janus.Windows.TimeLine.Design
 {
 	/// <summary>
-	/// Hosts a filter editor (JNSJ) inside a clipping panel and scrolls it by moving the editor to negative
+	/// Hosts a filter editor (FilterRow) inside a clipping panel and scrolls it by moving the editor to negative
 	/// offsets. The editor's 2,4 start offset forms the margin that PanelBounds and SetScrollH and
 	/// SetScrollV add back.
 	/// </summary>
 	internal class ScrollablePanel : ScrollableBase
 	{
-		private JNSJ pnlControl;
+		private FilterRow pnlControl;
 		private Panel pnlScrolling;
 		private EventHandler SelectedFilterChangedEvent;
 		private EventHandler ChangedEvent;
@@ -27,7 +27,7 @@ namespace Janus.Windows.TimeLine.Design
 		private void InitControl()
 		{
 			this.pnlScrolling = new System.Windows.Forms.Panel();
-			this.pnlControl = new JNSJ();
+			this.pnlControl = new FilterRow();
 
 			// Scrolling
 			this.pnlControl.Location = new System.Drawing.Point(2, 4);

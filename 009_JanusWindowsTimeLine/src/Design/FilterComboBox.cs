@@ -4,16 +4,16 @@ using System.Windows.Forms;
 namespace Janus.Windows.TimeLine.Design
 {
 	/// <summary>
-	/// The small list combo of the filter rows (JNSJ): its items, selection and change handler are
+	/// The small list combo of the filter rows (FilterRow): its items, selection and change handler are
 	/// set through a(...), the selected index and item read through c() and d(); a() gives the
 	/// style of its drop-down button.
 	/// </summary>
 	[System.ComponentModel.ToolboxItem(false)]
-	internal class JNSI : ComboBox
+	internal class FilterComboBox : ComboBox
 	{
 		private ScrollBarStyle buttonStyle = new ScrollBarStyle();
 
-		internal JNSI()
+		internal FilterComboBox()
 		{
 			this.DropDownStyle = ComboBoxStyle.DropDownList;
 		}

@@ -6,12 +6,12 @@ namespace Janus.Windows.TimeLine.Internal
 	/// One lane of a group's records: the right edge (in intervals from MinDate) reached by the
 	/// items placed in it so far, and its position among the group's lanes.
 	/// </summary>
-	internal class JNSS
+	internal class ItemLane
 	{
 		private double end;
 		private int index;
 
-		internal JNSS(int index)
+		internal ItemLane(int index)
 		{
 			this.index = index;
 		}
@@ -35,13 +35,13 @@ namespace Janus.Windows.TimeLine.Internal
 	/// <summary>
 	/// The lanes of one group, in the order they were opened; a() opens the next one.
 	/// </summary>
-	internal class JNST : IEnumerable
+	internal class ItemLaneCollection : IEnumerable
 	{
 		private ArrayList lanes = new ArrayList();
 
-		internal JNSS a()
+		internal ItemLane a()
 		{
-			JNSS lane = new JNSS(lanes.Count);
+			ItemLane lane = new ItemLane(lanes.Count);
 			lanes.Add(lane);
 			return lane;
 		}

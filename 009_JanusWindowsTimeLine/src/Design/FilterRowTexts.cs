@@ -1,12 +1,12 @@
 namespace Janus.Windows.TimeLine.Design
 {
 	/// <summary>
-	/// The texts of the filter rows (JNSJ): the condition operators' signs and words, the list
+	/// The texts of the filter rows (FilterRow): the condition operators' signs and words, the list
 	/// members of ObjectName, the font and the empty string. Each value is the one its name gives;
 	/// the control texts and names set only by the designer code (SizingGrip, MaxButton, ListEntry,
 	/// FormAsync, ClsnameLbnsArray) are left empty.
 	/// </summary>
-	internal static class LBNS
+	internal static class FilterRowTexts
 	{
 		internal const string EmptyString = "";
 		internal const string EmptyArrayString = "";

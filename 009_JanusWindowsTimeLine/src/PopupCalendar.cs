@@ -11,14 +11,14 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Represents a month calendar drop down.
 	/// </summary>
-	internal class JNSAP : Calendar
+	internal class PopupCalendar : Calendar
 	{
 		PopupHost host;
-		JNSAC owner;
+		IDropListOwner owner;
 		bool propagateMessage_;
 		System.Windows.Forms.Timer tmrLeftButtonUp_;
 
-		internal JNSAP(TimeLine timeLine)
+		internal PopupCalendar(TimeLine timeLine)
 		{
             this.timeLine = timeLine;
 		}
@@ -61,7 +61,7 @@ namespace Janus.Windows.TimeLine
 			// The dropped flag is set first because UnDrop and the mouse-up handler do nothing
 			// while it is false.
 			this.dropped = true;
-			this.owner = (JNSAC) owner;
+			this.owner = (IDropListOwner) owner;
 			ComputeSizes();
 			ComputeDroppedControlSize();
 

@@ -8,11 +8,11 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Represents a month list drop down.
 	/// </summary>
-	internal class JNSAQ : MonthScroller
+	internal class PopupMonthList : MonthScroller
 	{
 		PopupHost host;
 
-		internal JNSAQ()
+		internal PopupMonthList()
 		{
 		}
 

@@ -7,7 +7,7 @@ namespace Janus.Windows.TimeLine
 	/// calls): where they stand (ja), whether the mouse presses them (a) or is over them (b), and
 	/// how they are drawn.
 	/// </summary>
-	internal class JNSO
+	internal class CalendarButton
 	{
 		internal Rectangle ja = Rectangle.Empty;
 		private bool pressed;

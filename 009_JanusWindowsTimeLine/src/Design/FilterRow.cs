@@ -15,7 +15,7 @@ namespace Janus.Windows.TimeLine.Design
 	/// choose the field, the condition operator and the values of the
 	/// condition. Composite conditions are shown as nested rows.
 	/// </summary>
-	internal partial class JNSJ : UserControl 
+	internal partial class FilterRow : UserControl 
 	{
 		#region --- private members
 
@@ -63,17 +63,17 @@ namespace Janus.Windows.TimeLine.Design
 		/// A UI control for choosing whether the second value is
 		/// written as text or taken from a field.
 		/// </summary>
-		private JNSI comboBox5;
+		private FilterComboBox comboBox5;
 		/// <summary>
 		/// A UI control for displaying the Negation of the
 		/// current TimeLineFilterCondition.
 		/// </summary>
-		private JNSI comboBox6;
+		private FilterComboBox comboBox6;
 		/// <summary>
 		/// A UI control for choosing whether the first value is
 		/// written as text or taken from a field.
 		/// </summary>
-		private JNSI comboBox4;
+		private FilterComboBox comboBox4;
 
 		/// <summary>
 		/// The container of the components.
@@ -115,13 +115,13 @@ namespace Janus.Windows.TimeLine.Design
 		/// Initializes a new instance of the filter row. Invokes
 		/// the InitializeComponent method to initialize the UI components.
 		/// </summary>
-		public JNSJ()
+		public FilterRow()
 		{
 			this.InitializeComponent();
 
-			comboBox4.a(new object[] {LBNS.Conditional, LBNS.Value});
-			comboBox6.a(new object[] {LBNS.EmptyString, LBNS.NoNegation});
-			comboBox5.a(new object[] {LBNS.Conditional, LBNS.Value});
+			comboBox4.a(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
+			comboBox6.a(new object[] {FilterRowTexts.EmptyString, FilterRowTexts.NoNegation});
+			comboBox5.a(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
 
 			FillListControls();
 			FillFilterRow();
@@ -287,7 +287,7 @@ namespace Janus.Windows.TimeLine.Design
 			{
 				// With no active control here the focus is in a nested row; that row's active
 				// control is returned, or this row when none is focused.
-				JNSJ fr = (JNSJ) GetFocusedChild();
+				FilterRow fr = (FilterRow) GetFocusedChild();
 				if (fr == null)
 				{
 					return this;
@@ -314,7 +314,7 @@ namespace Janus.Windows.TimeLine.Design
 				if (this._DisplayMember != value)
 				{
 					this._DisplayMember = value;
-					if (_DisplayMember == null || _DisplayMember == LBNS.EmptyString)
+					if (_DisplayMember == null || _DisplayMember == FilterRowTexts.EmptyString)
 					{
 						flat = null;
 					}
@@ -396,7 +396,7 @@ namespace Janus.Windows.TimeLine.Design
 				ArrayList a = new ArrayList();
 				// The first entry has a null value and stands for no field, so SelectFirstItem
 				// leaves the field unset.
-				a.Add(new ObjectName(null, LBNS.EmptyArrayString));
+				a.Add(new ObjectName(null, FilterRowTexts.EmptyArrayString));
 				foreach (TimeLineField f in fields)
 				{
 					// Without a DisplayMember the caption comes from Utilities; otherwise it is the
@@ -412,8 +412,8 @@ namespace Janus.Windows.TimeLine.Design
 					}
 				}
 				cb.DataSource = a;
-				cb.ValueMember = LBNS.EnumMember;
-				cb.DisplayMember = LBNS.EnumDisplay;
+				cb.ValueMember = FilterRowTexts.EnumMember;
+				cb.DisplayMember = FilterRowTexts.EnumDisplay;
 			}
 			cb.SelectedValueChanged += new
 				System.EventHandler(this.Value_Changed);
@@ -426,27 +426,27 @@ namespace Janus.Windows.TimeLine.Design
 		private void FillListControls()
 		{
 			ArrayList arr = new ArrayList();
-			arr.Add(new ObjectName(ConditionOperator.Equal, LBNS.EqualsSign));
-			arr.Add(new ObjectName(ConditionOperator.NotEqual, LBNS.NotEqualsSign));
-			arr.Add(new ObjectName(ConditionOperator.GreaterThan, LBNS.GreaterThan));
-			arr.Add(new ObjectName(ConditionOperator.LessThan, LBNS.LessThan));
+			arr.Add(new ObjectName(ConditionOperator.Equal, FilterRowTexts.EqualsSign));
+			arr.Add(new ObjectName(ConditionOperator.NotEqual, FilterRowTexts.NotEqualsSign));
+			arr.Add(new ObjectName(ConditionOperator.GreaterThan, FilterRowTexts.GreaterThan));
+			arr.Add(new ObjectName(ConditionOperator.LessThan, FilterRowTexts.LessThan));
 			arr.Add(new ObjectName(ConditionOperator.GreaterThanOrEqualTo,
-				LBNS.GreaterThanOrEqualTo));
+				FilterRowTexts.GreaterThanOrEqualTo));
 			arr.Add(new ObjectName(ConditionOperator.LessThanOrEqualTo,
-				LBNS.LessThanOrEqualTo));
-			arr.Add(new ObjectName(ConditionOperator.Between, LBNS.Between));
-			arr.Add(new ObjectName(ConditionOperator.NotBetween, LBNS.NotBetween));
-			arr.Add(new ObjectName(ConditionOperator.Contains, LBNS.Contains));
-			arr.Add(new ObjectName(ConditionOperator.NotContains, LBNS.DoesNotContain));
-			arr.Add(new ObjectName(ConditionOperator.BeginsWith, LBNS.BeginsWith));
-			arr.Add(new ObjectName(ConditionOperator.EndsWith, LBNS.EndsWith));
-			arr.Add(new ObjectName(ConditionOperator.IsNull, LBNS.IsNull));
-			arr.Add(new ObjectName(ConditionOperator.NotIsNull, LBNS.IsNotNull));
-			arr.Add(new ObjectName(ConditionOperator.IsEmpty, LBNS.IsEmpty));
-			arr.Add(new ObjectName(ConditionOperator.NotIsEmpty, LBNS.IsNotEmpty));
+				FilterRowTexts.LessThanOrEqualTo));
+			arr.Add(new ObjectName(ConditionOperator.Between, FilterRowTexts.Between));
+			arr.Add(new ObjectName(ConditionOperator.NotBetween, FilterRowTexts.NotBetween));
+			arr.Add(new ObjectName(ConditionOperator.Contains, FilterRowTexts.Contains));
+			arr.Add(new ObjectName(ConditionOperator.NotContains, FilterRowTexts.DoesNotContain));
+			arr.Add(new ObjectName(ConditionOperator.BeginsWith, FilterRowTexts.BeginsWith));
+			arr.Add(new ObjectName(ConditionOperator.EndsWith, FilterRowTexts.EndsWith));
+			arr.Add(new ObjectName(ConditionOperator.IsNull, FilterRowTexts.IsNull));
+			arr.Add(new ObjectName(ConditionOperator.NotIsNull, FilterRowTexts.IsNotNull));
+			arr.Add(new ObjectName(ConditionOperator.IsEmpty, FilterRowTexts.IsEmpty));
+			arr.Add(new ObjectName(ConditionOperator.NotIsEmpty, FilterRowTexts.IsNotEmpty));
 			comboBox1.DataSource = arr;
-			comboBox1.ValueMember = LBNS.EnumMember;
-			comboBox1.DisplayMember = LBNS.EnumDisplay;
+			comboBox1.ValueMember = FilterRowTexts.EnumMember;
+			comboBox1.DisplayMember = FilterRowTexts.EnumDisplay;
 		}
 
 		/// <summary>
@@ -465,8 +465,8 @@ namespace Janus.Windows.TimeLine.Design
 				comboBox1.SelectedValue = _FilterCondition.ConditionOperator;
 				SelectField(comboBox2, _FilterCondition.ValueField1);
 				SelectField(comboBox3, _FilterCondition.ValueField2);
-				textBox0.Text = _FilterCondition.Value1 + LBNS.EmptyString;
-				textBox1.Text = _FilterCondition.Value2 + LBNS.EmptyString;
+				textBox0.Text = _FilterCondition.Value1 + FilterRowTexts.EmptyString;
+				textBox1.Text = _FilterCondition.Value2 + FilterRowTexts.EmptyString;
 				comboBox6.a(_FilterCondition.Negation ? 1 : 0);
 			}
 			else
@@ -477,8 +477,8 @@ namespace Janus.Windows.TimeLine.Design
 					SelectFirstItem(comboBox0);
 					SelectFirstItem(comboBox2);
 					SelectFirstItem(comboBox3);
-					textBox0.Text = LBNS.EmptyString;
-					textBox1.Text = LBNS.EmptyString;
+					textBox0.Text = FilterRowTexts.EmptyString;
+					textBox1.Text = FilterRowTexts.EmptyString;
 					comboBox1.SelectedValue = -1;
 					comboBox6.a(0);
 				}
@@ -523,13 +523,13 @@ namespace Janus.Windows.TimeLine.Design
 		/// <summary>
 		/// Finds the logical operator combo box of the given filter.
 		/// </summary>
-		private JNSI GetUIC(TimeLineFilterCondition filter)
+		private FilterComboBox GetUIC(TimeLineFilterCondition filter)
 		{
 			foreach (Control c in Controls)
 			{
-				if (c is JNSI && ((JNSI) c).Tag == filter)
+				if (c is FilterComboBox && ((FilterComboBox) c).Tag == filter)
 				{
-					return (JNSI) c;
+					return (FilterComboBox) c;
 				}
 			}
 			return null;
@@ -559,7 +559,7 @@ namespace Janus.Windows.TimeLine.Design
 					// that were created there.
 					if (! (FilterCondition.ownerCollection == null) || FilterCondition.Conditions.IndexOf(f) > 0)
 					{
-						JNSI c = GetUIC(f);
+						FilterComboBox c = GetUIC(f);
 						if (c != null)
 						{
 							current += 2;
@@ -568,7 +568,7 @@ namespace Janus.Windows.TimeLine.Design
 							current += 22;
 						}
 					}
-					JNSJ fr2 = FindFilterRow(f);
+					FilterRow fr2 = FindFilterRow(f);
 					if (fr2 != null)
 					{
 						fr2.Location = new Point(label0.Left, current);
@@ -605,14 +605,14 @@ namespace Janus.Windows.TimeLine.Design
 					if (! (FilterCondition.ownerCollection == null) || FilterCondition.Conditions.IndexOf(filter) > 0)
 					{
 						yPos += 2;
-						JNSI jnsi = GetLogicalCombo(filter);
+						FilterComboBox jnsi = GetLogicalCombo(filter);
 						jnsi.Location = new Point(comboBox0.Left + 8, yPos);
 						this.Controls.Add(jnsi);
 						yPos += 22;
 					}
 					// Each child row is a full recursive instance, so nested composites build
 					// their own child rows in turn when FilterCondition is set.
-					JNSJ fr = new JNSJ();
+					FilterRow fr = new FilterRow();
 					fr.BackColor = this.BackColor;
 					fr.TimeLine = _TimeLine;
 					fr.FilterCondition = filter;
@@ -650,15 +650,15 @@ namespace Janus.Windows.TimeLine.Design
 			ArrayList list = new ArrayList();
 			foreach (Control c in Controls)
 			{
-				if (c is JNSJ)
+				if (c is FilterRow)
 				{
 					list.Add(c);
 				}
-				if (c is JNSI)
+				if (c is FilterComboBox)
 				{
-					// Only logical combos carry a filter in Tag; the row's own JNSI controls have
+					// Only logical combos carry a filter in Tag; the row's own FilterComboBox controls have
 					// no Tag and must be kept.
-					if (((JNSI) c).Tag != null)
+					if (((FilterComboBox) c).Tag != null)
 					{
 						list.Add(c);
 					}
@@ -667,16 +667,16 @@ namespace Janus.Windows.TimeLine.Design
 
 			foreach (Control c in list)
 			{
-				if (c is JNSJ)
+				if (c is FilterRow)
 				{
-					JNSJ fr = (JNSJ) c;
+					FilterRow fr = (FilterRow) c;
 					fr.FilterChanged -= new
 						System.EventHandler(this.FilterRow_FilterChanged);
 					Controls.Remove(fr);
 				}
-				else if (c is JNSI)
+				else if (c is FilterComboBox)
 				{
-					JNSI jnsi = (JNSI) c;
+					FilterComboBox jnsi = (FilterComboBox) c;
 					jnsi.b(new EventHandler(LogicalOp_Changed));
 					Controls.Remove(jnsi);
 				}
@@ -696,9 +696,9 @@ namespace Janus.Windows.TimeLine.Design
 			this.textBox0 = new System.Windows.Forms.TextBox();
 			this.label1 = new System.Windows.Forms.Label();
 			this.textBox1 = new System.Windows.Forms.TextBox();
-			this.comboBox4 = new JNSI();
-			this.comboBox5 = new JNSI();
-			this.comboBox6 = new JNSI();
+			this.comboBox4 = new FilterComboBox();
+			this.comboBox5 = new FilterComboBox();
+			this.comboBox6 = new FilterComboBox();
 			this.SuspendLayout();
 			// 
 			// label0
@@ -716,7 +716,7 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			this.comboBox0.BackColor = System.Drawing.SystemColors.Window;
 			this.comboBox0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
-			this.comboBox0.DisplayMember = LBNS.EnumDisplay;
+			this.comboBox0.DisplayMember = FilterRowTexts.EnumDisplay;
 			this.comboBox0.Enabled = false;
 			this.comboBox0.ForeColor = System.Drawing.SystemColors.WindowText;
 			this.comboBox0.Location = new System.Drawing.Point(96, 2);
@@ -724,14 +724,14 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox0.Size = new System.Drawing.Size(120, 20);
 			this.comboBox0.TabIndex = 1;
 			this.comboBox0.SelectedValue = null;
-			this.comboBox0.ValueMember = LBNS.EnumMember;
+			this.comboBox0.ValueMember = FilterRowTexts.EnumMember;
 			this.comboBox0.SelectedValueChanged += new System.EventHandler(this.Value_Changed);
 			// 
 			// comboBox1
 			// 
 			this.comboBox1.BackColor = System.Drawing.SystemColors.Window;
 			this.comboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
-			this.comboBox1.DisplayMember = LBNS.EnumDisplay;
+			this.comboBox1.DisplayMember = FilterRowTexts.EnumDisplay;
 			this.comboBox1.Enabled = false;
 			this.comboBox1.ForeColor = System.Drawing.SystemColors.WindowText;
 			this.comboBox1.Location = new System.Drawing.Point(218, 2);
@@ -739,14 +739,14 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox1.Size = new System.Drawing.Size(104, 20);
 			this.comboBox1.TabIndex = 2;
 			this.comboBox1.SelectedValue = null;
-			this.comboBox1.ValueMember = LBNS.EnumMember;
+			this.comboBox1.ValueMember = FilterRowTexts.EnumMember;
 			this.comboBox1.SelectedValueChanged += new System.EventHandler(this.Operator_SelectedValueChanged);
 			// 
 			// comboBox2
 			// 
 			this.comboBox2.BackColor = System.Drawing.SystemColors.Window;
 			this.comboBox2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
-			this.comboBox2.DisplayMember = LBNS.EnumDisplay;
+			this.comboBox2.DisplayMember = FilterRowTexts.EnumDisplay;
 			this.comboBox2.Enabled = false;
 			this.comboBox2.ForeColor = System.Drawing.SystemColors.WindowText;
 			this.comboBox2.Location = new System.Drawing.Point(376, 2);
@@ -754,7 +754,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox2.Size = new System.Drawing.Size(120, 20);
 			this.comboBox2.TabIndex = 16;
 			this.comboBox2.SelectedValue = null;
-			this.comboBox2.ValueMember = LBNS.EnumMember;
+			this.comboBox2.ValueMember = FilterRowTexts.EnumMember;
 			this.comboBox2.Visible = false;
 			this.comboBox2.SelectedValueChanged += new System.EventHandler(this.Value_Changed);
 			// 
@@ -762,7 +762,7 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			this.comboBox3.BackColor = System.Drawing.SystemColors.Window;
 			this.comboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
-			this.comboBox3.DisplayMember = LBNS.EnumDisplay;
+			this.comboBox3.DisplayMember = FilterRowTexts.EnumDisplay;
 			this.comboBox3.Enabled = false;
 			this.comboBox3.ForeColor = System.Drawing.SystemColors.WindowText;
 			this.comboBox3.Location = new System.Drawing.Point(570, 2);
@@ -770,7 +770,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox3.Size = new System.Drawing.Size(120, 20);
 			this.comboBox3.TabIndex = 17;
 			this.comboBox3.SelectedValue = null;
-			this.comboBox3.ValueMember = LBNS.EnumMember;
+			this.comboBox3.ValueMember = FilterRowTexts.EnumMember;
 			this.comboBox3.Visible = false;
 			this.comboBox3.SelectedValueChanged += new System.EventHandler(this.Value_Changed);
 			// 
@@ -783,7 +783,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.textBox0.Name = "textBox0";
 			this.textBox0.Size = new System.Drawing.Size(108, 20);
 			this.textBox0.TabIndex = 5;
-			this.textBox0.Text = LBNS.SizingGrip;
+			this.textBox0.Text = FilterRowTexts.SizingGrip;
 			this.textBox0.TextChanged += new System.EventHandler(this.Text_Changed);
 			// 
 			// label1
@@ -794,7 +794,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.label1.Name = "label1";
 			this.label1.Size = new System.Drawing.Size(24, 14);
 			this.label1.TabIndex = 11;
-			this.label1.Text = LBNS.ClsnameLbnsArray;
+			this.label1.Text = FilterRowTexts.ClsnameLbnsArray;
 			this.label1.Visible = false;
 			this.label1.MouseDown += new System.Windows.Forms.MouseEventHandler(this.Control_MouseDown);
 			// 
@@ -807,7 +807,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.textBox1.Name = "textBox1";
 			this.textBox1.Size = new System.Drawing.Size(112, 20);
 			this.textBox1.TabIndex = 14;
-			this.textBox1.Text = LBNS.SizingGrip;
+			this.textBox1.Text = FilterRowTexts.SizingGrip;
 			this.textBox1.Visible = false;
 			this.textBox1.TextChanged += new System.EventHandler(this.Text_Changed);
 			// 
@@ -815,14 +815,14 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			this.comboBox4.a().ButtonAppearance = Appearance.Flat;
 			this.comboBox4.Enabled = false;
-			this.comboBox4.Font = new System.Drawing.Font(LBNS.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
+			this.comboBox4.Font = new System.Drawing.Font(FilterRowTexts.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
 			this.comboBox4.Location = new System.Drawing.Point(324, 2);
-			this.comboBox4.Name = LBNS.ListEntry;
+			this.comboBox4.Name = FilterRowTexts.ListEntry;
 			this.comboBox4.a(-1);
 			this.comboBox4.a((object)null);
 			this.comboBox4.Size = new System.Drawing.Size(50, 20);
 			this.comboBox4.TabIndex = 25;
-			this.comboBox4.Text = LBNS.MaxButton;
+			this.comboBox4.Text = FilterRowTexts.MaxButton;
 			this.comboBox4.a(false);
 			this.comboBox4.a((object[])null);
 			this.comboBox4.a(new EventHandler(this.VR_SelectedValueChanged));
@@ -831,14 +831,14 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			this.comboBox5.a().ButtonAppearance = Appearance.Flat;
 			this.comboBox5.Enabled = false;
-			this.comboBox5.Font = new System.Drawing.Font(LBNS.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
+			this.comboBox5.Font = new System.Drawing.Font(FilterRowTexts.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
 			this.comboBox5.Location = new System.Drawing.Point(520, 2);
 			this.comboBox5.Name = "comboBox5";
 			this.comboBox5.a(-1);
 			this.comboBox5.a((object)null);
 			this.comboBox5.Size = new System.Drawing.Size(50, 20);
 			this.comboBox5.TabIndex = 26;
-			this.comboBox5.Text = LBNS.MaxButton;
+			this.comboBox5.Text = FilterRowTexts.MaxButton;
 			this.comboBox5.a(false);
 			this.comboBox5.a((object[])null);
 			this.comboBox5.Visible = false;
@@ -853,7 +853,7 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox6.a((object)null);
 			this.comboBox6.Size = new System.Drawing.Size(34, 20);
 			this.comboBox6.TabIndex = 27;
-			this.comboBox6.Text = LBNS.MaxButton;
+			this.comboBox6.Text = FilterRowTexts.MaxButton;
 			this.comboBox6.a(false);
 			this.comboBox6.a((object[])null);
 			this.comboBox6.a(new EventHandler(this.LogicalOperator_Changed));
@@ -862,8 +862,8 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			this.BackColor = SystemColors.Window;
 			Controls.AddRange(new Control[] {this.comboBox6, this.comboBox5, this.comboBox4, this.label1, this.comboBox1, this.comboBox0, this.label0, this.textBox0, this.comboBox2, this.textBox1, this.comboBox3});
-			Font = new Font(LBNS.MicroSoftSans, 8.25F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
-			Name = LBNS.FormAsync;
+			Font = new Font(FilterRowTexts.MicroSoftSans, 8.25F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
+			Name = FilterRowTexts.FormAsync;
 			this.Size = new System.Drawing.Size(760, 24);
 			this.ResumeLayout(false);
 		}
@@ -979,11 +979,11 @@ namespace Janus.Windows.TimeLine.Design
                 object data = null;
 				// An empty box stores null, while two double quotes stand for a literal empty
 				// string value, so the user can tell "no value" apart from "empty text".
-				if (s != LBNS.EmptyString)
+				if (s != FilterRowTexts.EmptyString)
 				{
-					if (s == LBNS.EmptyString + '"' + '"')
+					if (s == FilterRowTexts.EmptyString + '"' + '"')
 					{
-						data = LBNS.EmptyString;
+						data = FilterRowTexts.EmptyString;
 					}
 					else
 					{
@@ -1073,16 +1073,16 @@ namespace Janus.Windows.TimeLine.Design
 			_SelectedCondition = false;
 			foreach (Control c in Controls)
 			{
-				if (c is JNSJ)
+				if (c is FilterRow)
 				{
-					((JNSJ) c).RemoveSelected();
+					((FilterRow) c).RemoveSelected();
 				}
 			}
 
 			Invalidate();
 		}
 
-		internal JNSJ FindFilterRow(TimeLineFilterCondition filter)
+		internal FilterRow FindFilterRow(TimeLineFilterCondition filter)
 		{
 			if (this.FilterCondition == filter)
 			{
@@ -1090,9 +1090,9 @@ namespace Janus.Windows.TimeLine.Design
 			}
 			foreach (Control c in Controls)
 			{
-				if (c is JNSJ)
+				if (c is FilterRow)
 				{
-					JNSJ foundIn = ((JNSJ) c).FindFilterRow(filter);
+					FilterRow foundIn = ((FilterRow) c).FindFilterRow(filter);
 					if (foundIn != null)
 					{
 						return foundIn;
@@ -1105,11 +1105,11 @@ namespace Janus.Windows.TimeLine.Design
 		/// <summary>
 		/// Gets the top-most filter row of the hierarchy.
 		/// </summary>
-		private JNSJ GetRootFilterRow()
+		private FilterRow GetRootFilterRow()
 		{
-			if (this.Parent is JNSJ)
+			if (this.Parent is FilterRow)
 			{
-				return ((JNSJ) this.Parent).GetRootFilterRow();
+				return ((FilterRow) this.Parent).GetRootFilterRow();
 			}
 			return this;
 		}
@@ -1156,9 +1156,9 @@ namespace Janus.Windows.TimeLine.Design
 				// -- Let the parent row, or this row if it is the top-level
 				// one, take this row as the selected row --
 				Control parent = this.Parent;
-				if (parent is JNSJ)
+				if (parent is FilterRow)
 				{
-					((JNSJ) parent).SelectedFilterRow = this;
+					((FilterRow) parent).SelectedFilterRow = this;
 				}
 				else
 				{
@@ -1181,14 +1181,14 @@ namespace Janus.Windows.TimeLine.Design
 				Control c = this.Parent;
 				// When this row loses the selection, the nearest ancestor row that still contains
 				// the focus is entered again so that a row stays selected.
-				while (c is JNSJ)
+				while (c is FilterRow)
 				{
 					// ------------------------------------------------
 					// -- If one is found, that control becomes the
 					// selected (focused) control
 					if (c.ContainsFocus)
 					{
-						((JNSJ) c).OnEnter(System.EventArgs.Empty);
+						((FilterRow) c).OnEnter(System.EventArgs.Empty);
 						break;
 					}
 					// ------------------------------------------------
@@ -1205,9 +1205,9 @@ namespace Janus.Windows.TimeLine.Design
 			// row, or null when focus is outside this row.
 			foreach (Control c in Controls)
 			{
-				if (c.ContainsFocus && c is JNSJ)
+				if (c.ContainsFocus && c is FilterRow)
 				{
-					return ((JNSJ) c).GetFocusedChild();
+					return ((FilterRow) c).GetFocusedChild();
 				}
 			}
 			if (this.ContainsFocus)
@@ -1221,7 +1221,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// Gets the selected filter row among this row and its children,
 		/// or selects the given row.
 		/// </summary>
-		internal JNSJ SelectedFilterRow
+		internal FilterRow SelectedFilterRow
 		{
 			get
 			{
@@ -1233,9 +1233,9 @@ namespace Janus.Windows.TimeLine.Design
 				}
 				foreach (Control c in Controls)
 				{
-					if (c is JNSJ)
+					if (c is FilterRow)
 					{
-						JNSJ jnsj = ((JNSJ) c).SelectedFilterRow;
+						FilterRow jnsj = ((FilterRow) c).SelectedFilterRow;
 						if (jnsj != null)
 						{
 							return jnsj;
@@ -1272,7 +1272,7 @@ namespace Janus.Windows.TimeLine.Design
 		{
 			if (_FilterCondition != null)
 			{
-				JNSI cb = (JNSI) sender;
+				FilterComboBox cb = (FilterComboBox) sender;
 				TimeLineFilterCondition f =
 					(TimeLineFilterCondition) cb.Tag;
 				// The combo's Tag holds the child condition whose join operator it edits, not this
@@ -1281,9 +1281,9 @@ namespace Janus.Windows.TimeLine.Design
 				this.Changed();
 			}
 		}
-		private JNSI GetLogicalCombo(TimeLineFilterCondition filter)
+		private FilterComboBox GetLogicalCombo(TimeLineFilterCondition filter)
 		{
-			JNSI jnsi = new JNSI();
+			FilterComboBox jnsi = new FilterComboBox();
 			jnsi.a(true);
 			jnsi.a(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
 			jnsi.a((object) filter.LogicalOperator);
@@ -1314,7 +1314,7 @@ namespace Janus.Windows.TimeLine.Design
 			}
 			else
 			{
-				textBox0.Text = LBNS.EmptyString;
+				textBox0.Text = FilterRowTexts.EmptyString;
 			}
 		}
 
@@ -1345,7 +1345,7 @@ namespace Janus.Windows.TimeLine.Design
 			}
 			else
 			{
-				textBox1.Text = LBNS.EmptyString;
+				textBox1.Text = FilterRowTexts.EmptyString;
 			}
 		}
 
@@ -1392,9 +1392,9 @@ namespace Janus.Windows.TimeLine.Design
 				}
 				foreach (Control c in Controls)
 				{
-					if (c is JNSJ)
+					if (c is FilterRow)
 					{
-						JNSJ jnsj = (JNSJ) c;
+						FilterRow jnsj = (FilterRow) c;
 						jnsj.SelectedFilterCondition = value;
 						// Stops once a child took the selection; children that do not hold the
 						// condition leave it unselected.
