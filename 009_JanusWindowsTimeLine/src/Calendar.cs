@@ -523,7 +523,7 @@ namespace Janus.Windows.TimeLine
 			{
 				// The Today and Clear buttons act only if the mouse is released over the same
 				// button that was pressed.
-				if (this.indexTodayText.ja.Contains(e.X,e.Y) )
+				if (this.indexTodayText.Bounds.Contains(e.X,e.Y) )
 				{
 					this.SetToday();
 				}
@@ -532,7 +532,7 @@ namespace Janus.Windows.TimeLine
 			else
 			if ( this.pressedButton == this.indexClearText )
 			{
-				if (this.indexClearText.ja.Contains(e.X,e.Y) )
+				if (this.indexClearText.Bounds.Contains(e.X,e.Y) )
 				{
 					this.ClearDate();
 				}
@@ -605,11 +605,11 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( GetButtonAt( e.X, e.Y ) != this.pressedButton )
 				{
-					this.pressedButton.a(false);
+					this.pressedButton.SetPressed(false);
 				}
 				else
 				{
-					this.pressedButton.a(true);
+					this.pressedButton.SetPressed(true);
 				}
 				return;
 			}
@@ -758,12 +758,12 @@ namespace Janus.Windows.TimeLine
 
 		private CalendarButton GetButtonAt( int x, int y )
 		{
-			if ( this.indexTodayText.a( x, y ) )
+			if ( this.indexTodayText.Contains( x, y ) )
 			{
 				return indexTodayText;
 			}
 			else
-			if ( this.indexClearText.a( x, y ) )
+			if ( this.indexClearText.Contains( x, y ) )
 			{
 				return indexClearText;
 			}
@@ -1069,11 +1069,11 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 
-				if (!this.indexTodayText.ja.IsEmpty)
+				if (!this.indexTodayText.Bounds.IsEmpty)
 				{
 					if (this.ThemeEnabled && ThemeRenderer.IsThemed(CurrentVisualStyle == VisualStyle.Office2003))
 					{
-						ThemeRenderer.DrawThemedTextBox(g, indexTodayText.ja, this.HeaderFont, todayText, indexTodayText.b(), indexTodayText.a());
+						ThemeRenderer.DrawThemedTextBox(g, indexTodayText.Bounds, this.HeaderFont, todayText, indexTodayText.IsHot(), indexTodayText.IsPressed());
 					}
 					else
 					{
@@ -1081,11 +1081,11 @@ namespace Janus.Windows.TimeLine
 						if (CurrentVisualStyle == VisualStyle.Office2003)
 						{
 							Rectangle rec;
-							rec = indexTodayText.ja;
+							rec = indexTodayText.Bounds;
 
 
 							Brush brush = null;
-							if (indexTodayText.a() || indexTodayText.b())
+							if (indexTodayText.IsPressed() || indexTodayText.IsHot())
 							{
 								brush = SelectedFormatStyle.GetBackColorBrush(rec);
 							}
@@ -1110,30 +1110,30 @@ namespace Janus.Windows.TimeLine
 
 							g.DrawString(TodayText, HeaderFormatStyle.GetStyleFont(this.Font), HeaderFormatStyle.GetForeColorBrush(ForeColor), rec, drawFormat);
 
-							if (indexTodayText.b() || indexTodayText.a())
+							if (indexTodayText.IsHot() || indexTodayText.IsPressed())
 							{
 								Utilities.DrawRectangleBorder(g, System.Drawing.SystemPens.Highlight, rec);
 							}
 						}
 						else
 						{
-							indexTodayText.a(g, todayText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
+							indexTodayText.Draw(g, todayText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
 						}
 					}
 				}
 
-				if (!indexClearText.ja.IsEmpty)
+				if (!indexClearText.Bounds.IsEmpty)
 				{
 					if (ThemeEnabled && ThemeRenderer.IsThemed(CurrentVisualStyle == VisualStyle.Office2003))
 					{
-						if (!ThemeRenderer.DrawThemedTextBox(g, this.indexClearText.ja, this.HeaderFont, this.clearText, indexClearText.b(), indexClearText.a()))
+						if (!ThemeRenderer.DrawThemedTextBox(g, this.indexClearText.Bounds, this.HeaderFont, this.clearText, indexClearText.IsHot(), indexClearText.IsPressed()))
 						{
-							indexClearText.a(g, clearText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
+							indexClearText.Draw(g, clearText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
 						}
 					}
 					else
 					{
-						indexClearText.a(g, clearText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
+						indexClearText.Draw(g, clearText, HeaderFont, ScrollStyle, this.RightToLeft == RightToLeft.Yes);
 					}
 				}
 				this.DrawBorder(e.Graphics);
@@ -3409,12 +3409,12 @@ namespace Janus.Windows.TimeLine
 				{
 					if (currentButton != null)
 					{
-						currentButton.b(false);
+						currentButton.SetHot(false);
 					}
 					currentButton = value;
 					if (currentButton != null)
 					{
-						currentButton.b(true);
+						currentButton.SetHot(true);
 					}
 				}
 			}
@@ -3434,12 +3434,12 @@ namespace Janus.Windows.TimeLine
 				{
 					if ( pressedButton!=null )
 					{
-						pressedButton.a(false);
+						pressedButton.SetPressed(false);
 					}
 					pressedButton = value;
 					if ( pressedButton!=null )
 					{
-						pressedButton.a(true);
+						pressedButton.SetPressed(true);
 					}
 				}
 			}

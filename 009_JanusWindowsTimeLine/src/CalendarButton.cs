@@ -4,43 +4,43 @@ namespace Janus.Windows.TimeLine
 {
 	/// <summary>
 	/// The Today and None buttons under the months of the Calendar (written from the Calendar's
-	/// calls): where they stand (ja), whether the mouse presses them (a) or is over them (b), and
+	/// calls): where they stand, whether the mouse presses them or is over them, and
 	/// how they are drawn.
 	/// </summary>
 	internal class CalendarButton
 	{
-		internal Rectangle ja = Rectangle.Empty;
+		internal Rectangle Bounds = Rectangle.Empty;
 		private bool pressed;
 		private bool hot;
 
-		internal bool a(int x, int y)
+		internal bool Contains(int x, int y)
 		{
-			return this.ja.Contains(x, y);
+			return this.Bounds.Contains(x, y);
 		}
 
-		internal bool a()
+		internal bool IsPressed()
 		{
 			return this.pressed;
 		}
 
-		internal void a(bool value)
+		internal void SetPressed(bool value)
 		{
 			this.pressed = value;
 		}
 
-		internal bool b()
+		internal bool IsHot()
 		{
 			return this.hot;
 		}
 
-		internal void b(bool value)
+		internal void SetHot(bool value)
 		{
 			this.hot = value;
 		}
 
-		internal void a(Graphics g, string text, Font font, ScrollBarStyle style, bool rightToLeft)
+		internal void Draw(Graphics g, string text, Font font, ScrollBarStyle style, bool rightToLeft)
 		{
-			Rectangle face = style.DrawButton(g, this.ja, this.hot, this.pressed);
+			Rectangle face = style.DrawButton(g, this.Bounds, this.hot, this.pressed);
 			StringFormat format = new StringFormat();
 			format.Alignment = StringAlignment.Center;
 			format.LineAlignment = StringAlignment.Center;

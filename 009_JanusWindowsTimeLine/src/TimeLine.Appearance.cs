@@ -68,7 +68,7 @@ namespace Janus.Windows.TimeLine
 		/// that tier's Interval and Count to b, and the items zone picks a row. base.Invalidate
 		/// runs at the end, except on the early return below.
 		/// </summary>
-		private void ae()
+		private void FocusNextZone()
 		{
 			FocusZone zone = GetNextZone( focusZone );
 			FocusZone = zone;
@@ -122,7 +122,7 @@ namespace Janus.Windows.TimeLine
 					focusedItem = null;
 					focusedRow = row;
 
-					b( row );
+					SelectGroupRow( row );
 				}
 				else if ( topRow != null )
 				{
@@ -185,7 +185,7 @@ namespace Janus.Windows.TimeLine
 				case TimeLineArea.TimeLineItem:
 					FocusZone = FocusZone.Items;
 					focusedItem = GetItemAt( e.X, e.Y );
-					q( focusedItem );
+					SelectItem( focusedItem );
 					focusedRow = row;
 					mouseDownLocation = new Point( e.X, e.Y );
 					break;
@@ -207,13 +207,13 @@ namespace Janus.Windows.TimeLine
 					FocusZone = FocusZone.Items;
 					focusedItem = null;
 					focusedRow = row;
-					b( row );
+					SelectGroupRow( row );
 					break;
 				case TimeLineArea.TopTier:
 				case TimeLineArea.MiddleTier:
 					if ( dropDownNavigator )
 					{
-						d( true );
+						DropCalendar( true );
 					}
 					break;
 			}
@@ -233,9 +233,9 @@ namespace Janus.Windows.TimeLine
 			mouseIsDown = false; 
 		} 
 
-		private void d( bool activate )
+		private void DropCalendar( bool activate )
 		{
-			dropDownCalendar.ThemeEnabled = b( ThemedArea.DropDownCalendar );
+			dropDownCalendar.ThemeEnabled = IsAreaThemed( ThemedArea.DropDownCalendar );
 			dropDownCalendar.CurrentVisualStyle = GetVisualStyle(ThemedArea.DropDownCalendar);
 			dropDownCalendar.FirstDayOfWeek = FirstDayOfWeek;
 			// The calendar is no child of the TimeLine, so it takes its font here; its first font
@@ -320,7 +320,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			// Only x decides the date; y counts only for the bounds test.
-			return e( x );
+			return GetDateTimeAtX( x );
 		}
 
 		/// <summary>
@@ -338,10 +338,10 @@ namespace Janus.Windows.TimeLine
 				return DateTime.MinValue;
 			}
 
-			DateTime date = e( x );
+			DateTime date = GetDateTimeAtX( x );
 			if ( roundDate )
 			{
-				// Rounding is applied after e(x), using BottomTier's Interval and Count.
+				// Rounding is applied after GetDateTimeAtX(x), using BottomTier's Interval and Count.
 				date = this.Floor(date, BottomTier.Interval, BottomTier.Count);
 			}
 
@@ -357,7 +357,7 @@ namespace Janus.Windows.TimeLine
 		/// and the result is counted from firstDate. Only x is used; the public callers check bounds
 		/// first.
 		/// </summary>
-		private DateTime e( int x )
+		private DateTime GetDateTimeAtX( int x )
 		{
 			float f = x;
 
@@ -404,7 +404,7 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// Same unit arithmetic as e(int), but counted from date, so units need not come from a
+		/// Same unit arithmetic as GetDateTimeAtX(int), but counted from date, so units need not come from a
 		/// pixel offset.
 		/// </summary>
 		private DateTime a( DateTime date, float units )
@@ -508,17 +508,17 @@ namespace Janus.Windows.TimeLine
 		}
 
 
-		private int e( bool previous )
+		private int GetStepSeconds( bool previous )
 		{
-			return this.a( selectedRange.Start, previous );
+			return this.GetStepSeconds( selectedRange.Start, previous );
 		}
 
 		/// <summary>
 		/// Returns a span in seconds for date. In the top and middle scale zones the tier's
-		/// Interval is used without its Count. Any other zone defers to b, which applies
+		/// Interval is used without its Count. Any other zone defers to GetBottomTierStepSeconds, which applies
 		/// BottomTier.Count. previous selects the year or month before date.
 		/// </summary>
-		private int a( DateTime date, bool previous )
+		private int GetStepSeconds( DateTime date, bool previous )
 		{
 			if ( focusZone == FocusZone.TopTierScale
 				|| focusZone == FocusZone.MiddleTierScale )
@@ -569,11 +569,11 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				return b( date, previous );
+				return GetBottomTierStepSeconds( date, previous );
 			}
 		}
 
-		private int b( DateTime date, bool previous )
+		private int GetBottomTierStepSeconds( DateTime date, bool previous )
 		{
 			if ( BottomTier.Interval == TimeLineInterval.Year )
 			{
@@ -615,7 +615,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		private int af()
+		private int GetSelectedRangeSeconds()
 		{
 			if ( selectedRange.Start != DateTime.MinValue )
 			{
@@ -628,7 +628,7 @@ namespace Janus.Windows.TimeLine
 			return 0;
 		}
 
-		internal void b( RowInfo row )
+		internal void SelectGroupRow( RowInfo row )
 		{
 			TimeLineGroupRow selectedGroup = selectedItems.FindGroupRow( row.Node.Item );
 			if ( allowMultiSelect )
@@ -695,7 +695,7 @@ namespace Janus.Windows.TimeLine
 			base.Invalidate();
 		}
 
-		internal void q( TimeLineItem item )
+		internal void SelectItem( TimeLineItem item )
 		{
 			if ( allowMultiSelect )
 			{
@@ -1506,7 +1506,7 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 
-		internal bool b( ThemedArea area )
+		internal bool IsAreaThemed( ThemedArea area )
 		{
 			// Any bit shared between area and ThemedAreas counts, but only while isThemed is set.
 			if ( isThemed && ( ThemedAreas & area ) != 0 )

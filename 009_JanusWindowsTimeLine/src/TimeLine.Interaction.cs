@@ -799,11 +799,11 @@ namespace Janus.Windows.TimeLine
 				{
 					if (this.snapToGridLines)
 					{
-						rowStartTime = e((int)x.proposedLayoutRectangle.X + 1);
+						rowStartTime = GetDateTimeAtX((int)x.proposedLayoutRectangle.X + 1);
 						rowStartTime = this.Floor(rowStartTime, this.BottomTier.Interval, this.BottomTier.Count);
 					}
 					else
-						rowStartTime = e((int)x.proposedLayoutRectangle.X);
+						rowStartTime = GetDateTimeAtX((int)x.proposedLayoutRectangle.X);
 					// End is rebuilt from the duration so a move never changes an item's length.
 					DateTime rowEndTime = rowStartTime + x.Duration;
 					DroppingItemEventArgs die = new DroppingItemEventArgs(x.BoundItem, rowStartTime, rowEndTime, dRow);
@@ -1104,12 +1104,12 @@ namespace Janus.Windows.TimeLine
 			// and the view scrolls when the pointer leaves the client area.
 			if (selectingRange)
 			{
-				DateTime endTime = this.e(e.X);
+				DateTime endTime = this.GetDateTimeAtX(e.X);
 				if (endTime == System.DateTime.MinValue)
 				{
 					if (e.X >= ClientRectangle.Right)
 					{
-						endTime = this.e(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
+						endTime = this.GetDateTimeAtX(this.ClientRectangle.Right).AddSeconds(this.HOffsetDiff(false));
 						this.FirstDate = firstDate.AddSeconds(this.HOffsetDiff(false));
 					}
 					else if (e.X <= ClientRectangle.Left)

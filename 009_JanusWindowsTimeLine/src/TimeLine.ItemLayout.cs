@@ -686,20 +686,20 @@ namespace Janus.Windows.TimeLine
 					// always takes it, so every item shares one lane.
 					foreach (ItemLane item in wUnavailable)
 					{
-						if ((processGroupAsRowHeader || item.a() <= leftCoordinate))
+						if ((processGroupAsRowHeader || item.GetEnd() <= leftCoordinate))
 						{
 							doesNotFitAnywhere = false;
 							rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
 							//temporarily setting the right X
-							item.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
+							item.SetEnd(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
 							record2.RealDuration = rightCoordinate;
-							if (rightCoordinate + leftCoordinate > item.a())
+							if (rightCoordinate + leftCoordinate > item.GetEnd())
 							{
-								item.a(rightCoordinate + leftCoordinate);
+								item.SetEnd(rightCoordinate + leftCoordinate);
 							}
-							record2.LaneEnd = item.a();
+							record2.LaneEnd = item.GetEnd();
 							record2.Position = leftCoordinate;
-							record2.Lane = item.b();
+							record2.Lane = item.GetIndex();
 							break;
 						}
 					}
@@ -714,17 +714,17 @@ namespace Janus.Windows.TimeLine
 							TimeLineGroupRow jCourse = dt.GroupRow;
 							jZw.GroupRow = jCourse;
 						}
-						ItemLane Dn = wUnavailable.a();
+						ItemLane Dn = wUnavailable.AddLane();
 						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
-						Dn.a(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
+						Dn.SetEnd(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
 						record2.RealDuration = rightCoordinate;
-						if (rightCoordinate + leftCoordinate > Dn.a())
+						if (rightCoordinate + leftCoordinate > Dn.GetEnd())
 						{
-							Dn.a(rightCoordinate + leftCoordinate);
+							Dn.SetEnd(rightCoordinate + leftCoordinate);
 						}
-						record2.LaneEnd = Dn.a();
+						record2.LaneEnd = Dn.GetEnd();
 						record2.Position = leftCoordinate;
-						record2.Lane = Dn.b();
+						record2.Lane = Dn.GetIndex();
 						tierRenderer.Add(jZw);
 					}
 				}

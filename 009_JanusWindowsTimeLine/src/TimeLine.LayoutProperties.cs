@@ -97,7 +97,7 @@ namespace Janus.Windows.TimeLine
 				}
 				// The last date is the date under the right edge of the client area, not a stored
 				// value.
-				return e(ClientRectangle.Right);}
+				return GetDateTimeAtX(ClientRectangle.Right);}
 		}
 		private void OnLastDateChanged(DateTime value)
 		{

@@ -741,7 +741,7 @@ namespace Janus.Windows.TimeLine
 				if (nextItem != null)
 				{
 					this.focusedItem = nextItem.Record;
-					this.q(this.focusedItem);
+					this.SelectItem(this.focusedItem);
 					this.ScrollIntoView(nextItem);
 					// Update processes the pending paint before akf's location is read for the
 					// area lookup.
@@ -755,7 +755,7 @@ namespace Janus.Windows.TimeLine
 					this.focusedRow = this.GetPreviousGroup();
 					if (this.focusedRow != null)
 					{
-						this.b(this.focusedRow);
+						this.SelectGroupRow(this.focusedRow);
 						this.ScrollIntoView(this.focusedRow.Node);
 					}
 				}
@@ -834,7 +834,7 @@ namespace Janus.Windows.TimeLine
 				if (nextItem != null)
 				{
 					this.focusedItem = nextItem.Record;
-					this.q(this.focusedItem);
+					this.SelectItem(this.focusedItem);
 					this.EnsureVisible(this.focusedItem);
 					this.Update();
 					this.focusedRow = this.GetAreaAt((int)this.focusedItem.proposedLayoutRectangle.Location.X, (int)this.focusedItem.proposedLayoutRectangle.Location.Y);
@@ -854,7 +854,7 @@ namespace Janus.Windows.TimeLine
 						this.focusedRow = this.GetPreviousGroup();
 						if (this.focusedRow != null)
 						{
-							this.b(this.focusedRow);
+							this.SelectGroupRow(this.focusedRow);
 							this.ScrollIntoView(this.focusedRow.Node);
 						}
 					}
@@ -1270,7 +1270,7 @@ namespace Janus.Windows.TimeLine
 		{
 			// If nothing is assigned as an outline color, we want to try to override that value 
 			// and set it based on visual style.
-			if (this.b(ThemedArea.Border))
+			if (this.IsAreaThemed(ThemedArea.Border))
 			{
 				if (this.dragHelper == null)
 				{
@@ -1400,7 +1400,7 @@ namespace Janus.Windows.TimeLine
 							isFaded = false;
 						}
 					}
-					this.a(e.Graphics, this.TopTier, this.firstDate, this.TopTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
+					this.PaintUpperTier(e.Graphics, this.TopTier, this.firstDate, this.TopTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, true);
 				}
 				if (this.TimescaleTiers != TimescaleTiers.OneTier)
 				{
@@ -1411,13 +1411,13 @@ namespace Janus.Windows.TimeLine
 					{
 						isFaded = false;
 					}
-					this.a(e.Graphics, this.MiddleTier, this.firstDate, this.MiddleTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.timescaleTiers == TimescaleTiers.TwoTiers);
+					this.PaintUpperTier(e.Graphics, this.MiddleTier, this.firstDate, this.MiddleTier.Bounds, e.ClipRectangle, ThemedArea.UpperTierScale, isFaded, this.timescaleTiers == TimescaleTiers.TwoTiers);
 					if (this.TimescaleTiers == TimescaleTiers.ThreeTiers)
 					{
 						e.Graphics.DrawLine(SystemPens.ControlLightLight, this.MiddleTier.Bounds.Left, this.MiddleTier.Bounds.Top, this.MiddleTier.Bounds.Right, this.MiddleTier.Bounds.Top);
 					}
 				}
-				this.a(e.Graphics, this.firstDate, this.BottomTier.Bounds, this.columnWidth, this.intervalWidth, e.ClipRectangle, this.BottomTier.NewSchedule);
+				this.PaintLowerTier(e.Graphics, this.firstDate, this.BottomTier.Bounds, this.columnWidth, this.intervalWidth, e.ClipRectangle, this.BottomTier.NewSchedule);
 
 				clientHeaderAreaChecked.Dispose();
 				clientHeaderAreaChecked = null;

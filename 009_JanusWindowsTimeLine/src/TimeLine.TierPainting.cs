@@ -366,7 +366,7 @@ namespace Janus.Windows.TimeLine
 			return A0.Subtract(new System.TimeSpan(num3, 0, 0, 0)).Date;
 		}
 
-		internal void a(System.Drawing.Graphics graphics, Timescale timescale, System.DateTime dateTime, System.Drawing.Rectangle rectangle, System.Drawing.StringFormat format, TimeLineFormatStyle formatStyle, bool showWeeks, bool drawNewTimes, float colWidth)
+		internal void DrawUpperTierLabels(System.Drawing.Graphics graphics, Timescale timescale, System.DateTime dateTime, System.Drawing.Rectangle rectangle, System.Drawing.StringFormat format, TimeLineFormatStyle formatStyle, bool showWeeks, bool drawNewTimes, float colWidth)
 		{
 			RectangleF empty;
 			float num = (float) rectangle.Left;
@@ -375,11 +375,11 @@ namespace Janus.Windows.TimeLine
 			System.DateTime baseTime = this.Floor(dateTime, timescale.Interval, timescale.Count);
 			System.Drawing.Rectangle zero = System.Drawing.Rectangle.Empty;
 			System.DateTime time = baseTime;
-			string s = this.a(timescale);
+			string s = this.GetUpperTierFormat(timescale);
 			Brush brush = formatStyle.GetForeColorBrush(this.ForeColor);
 			// Seconds covered by one column of width colWidth; this converts time to pixels. Hour,
 			// Count 2, 3600 s per column and colWidth 50 give a 100 px label cell.
-			int colDurationSeconds = this.b(dateTime, false);
+			int colDurationSeconds = this.GetBottomTierStepSeconds(dateTime, false);
 			float incrementColWidth = 0.0f;
 			do
 			{
@@ -646,7 +646,7 @@ namespace Janus.Windows.TimeLine
 		/// intervalWidth each and adds the day fraction. For example, 10 to 20 March with intervalWidth = 60 adds (20 -
 		/// 10 + 1) / 31 * 60, about 21.3 px.
 		/// </summary>
-		private RectangleF a(Rectangle r)
+		private RectangleF GetSelectionBounds(Rectangle r)
 		{
 			double num = ((this.DateTimeToPixelX(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
 			double num2 = 0.0;
@@ -671,7 +671,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				num2 = this.af() / this.secondsPerPixel * this.intervalWidth;
+				num2 = this.GetSelectedRangeSeconds() / this.secondsPerPixel * this.intervalWidth;
 			}
 			return new RectangleF((float) num, (float) r.Y, (float) num2, (float) r.Height);
 		}
@@ -680,7 +680,7 @@ namespace Janus.Windows.TimeLine
 		/// Paints one upper tier: background, then the selection, then labels, then the bottom
 		/// separator, so each layer sits on top of the one before.
 		/// </summary>
-		internal void a(Graphics graphics, Timescale timescale, DateTime startDateTime, Rectangle clipRectangle, Rectangle bounds, ThemedArea area, bool drawStartOfTiers, bool drawNewTimes)
+		internal void PaintUpperTier(Graphics graphics, Timescale timescale, DateTime startDateTime, Rectangle clipRectangle, Rectangle bounds, ThemedArea area, bool drawStartOfTiers, bool drawNewTimes)
 		{
 			StringFormat f = new StringFormat();
 			f.FormatFlags |= StringFormatFlags.NoWrap;
@@ -688,7 +688,7 @@ namespace Janus.Windows.TimeLine
 			f.Alignment = StringAlignment.Near;
 			f.FormatFlags |= StringFormatFlags.FitBlackBox;
 			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
-			bool flag = this.b(area);
+			bool flag = this.IsAreaThemed(area);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(timescale.FormatStyle);
 			Brush ab = null;
@@ -759,7 +759,7 @@ namespace Janus.Windows.TimeLine
 					{
 						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
 					}
-					RectangleF a = this.a(clipRectangle);
+					RectangleF a = this.GetSelectionBounds(clipRectangle);
 					if (formatStyle2 != null)
 					{
 						ab = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
@@ -778,7 +778,7 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			this.a(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
+			this.DrawUpperTierLabels(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
 			Pen pen = null;
 			if (flag)
 			{
@@ -800,14 +800,14 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Paints the lower tier; a zero-sized rectangle draws nothing.
 		/// </summary>
-		internal void a(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, Rectangle clipRectangle, bool drawNewTimes)
+		internal void PaintLowerTier(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, Rectangle clipRectangle, bool drawNewTimes)
 		{
 			if ((rectangle.Height == 0) || (rectangle.Width == 0))
 			{
 				return;
 			}
 			Brush br = null;
-			bool flag = this.b(ThemedArea.LowerTierScale);
+			bool flag = this.IsAreaThemed(ThemedArea.LowerTierScale);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(this.BottomTier.FormatStyle);
 			TimeLineFormatStyle formatStyle2 = null;
@@ -850,7 +850,7 @@ namespace Janus.Windows.TimeLine
 					{
 						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
 					}
-					RectangleF a = this.a(rectangle);
+					RectangleF a = this.GetSelectionBounds(rectangle);
 					if (formatStyle2 != null)
 					{
 						br = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
@@ -870,7 +870,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 			// Labels and ticks come after the fills so they are not covered.
-			this.a(graphics, startDateTime, rectangle, colWidth, intervalSeconds, flag, formatStyle);
+			this.DrawLowerTierLabels(graphics, startDateTime, rectangle, colWidth, intervalSeconds, flag, formatStyle);
 			if (flag)
 			{
 				// Themed mode adds a light line along the top edge.
@@ -913,7 +913,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// CustomFormat, when not empty, overrides the built-in format for every interval.
 		/// </summary>
-		private string a(Timescale A0)
+		private string GetUpperTierFormat(Timescale A0)
 		{
 			if (A0.CustomFormat.Length > 0)
 			{
@@ -969,7 +969,7 @@ namespace Janus.Windows.TimeLine
 			}
 			}
 		}
-		private string ai()
+		private string GetBottomTierFormat()
 		{
 			if (this.BottomTier.CustomFormat.Length > 0)
 			{
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 		}
-		internal void a(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
+		internal void DrawLowerTierLabels(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
 		{
 			Brush brush1 = formatStyle.GetForeColorBrush(this.ForeColor);
 			StringFormat format1 = new StringFormat();
@@ -1040,7 +1040,7 @@ namespace Janus.Windows.TimeLine
 			float y = ef1.Bottom - 1;
 			string text2 = "";
 			TimeLineInterval timeLineInterval = this.BottomTier.Interval;
-			string text3 = this.ai();
+			string text3 = this.GetBottomTierFormat();
 			System.DateTime time = this.Floor(startDateTime, this.BottomTier.Interval, this.BottomTier.Count);
 			while (num1 < rectangle.Right)
 			{

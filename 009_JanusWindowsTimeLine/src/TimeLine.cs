@@ -1199,7 +1199,7 @@ namespace Janus.Windows.TimeLine
                             if (trTarget == null)
                                 break;
 
-                            this.b(trTarget);
+                            this.SelectGroupRow(trTarget);
                             this.focusedRow = trTarget;
                             this.focusedItem = null;
                             // b() is used as the row's position in visibleRows. Scrolling happens
@@ -1249,7 +1249,7 @@ namespace Janus.Windows.TimeLine
                             if (trTarget == null)
                                 break;
 
-                            this.b(trTarget);
+                            this.SelectGroupRow(trTarget);
                             this.focusedRow = trTarget;
                             this.focusedItem = null;
 
@@ -1282,7 +1282,7 @@ namespace Janus.Windows.TimeLine
                     if (trTarget == null)
                         break;
 
-                    this.b(trTarget);
+                    this.SelectGroupRow(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
                     if (trTarget.NodeIndex + 1 > base.VScroll.Value + base.VScroll.LargeChange)
@@ -1297,7 +1297,7 @@ namespace Janus.Windows.TimeLine
                     if (trTarget == null)
                         break;
 
-                    this.b(trTarget);
+                    this.SelectGroupRow(trTarget);
                     this.focusedRow = trTarget;
                     this.focusedItem = null;
                     if (trTarget.NodeIndex < base.VScroll.Value)
@@ -1379,22 +1379,22 @@ namespace Janus.Windows.TimeLine
                 {
                     case Keys.Left:
                     case Keys.Down:
-                        tSpan = new TimeSpan(0, 0, -this.e(true));
+                        tSpan = new TimeSpan(0, 0, -this.GetStepSeconds(true));
                         break;
 
                     case Keys.Right:
                     case Keys.Up:
-                        tSpan = new TimeSpan(0, 0, this.e(false));
+                        tSpan = new TimeSpan(0, 0, this.GetStepSeconds(false));
                         break;
                 }
 
                 if (tSpan != TimeSpan.Zero)
                 {
                     DateTime tStartTime = rangeAnchor.Add(tSpan);
-                    // The new range starts at the shifted anchor and lasts a(start, false)
+                    // The new range starts at the shifted anchor and lasts GetStepSeconds(start, false)
                     // seconds. Example: an anchor at 9:00 and a forward step of 3600 give a start
                     // of 10:00.
-                    DateTime tEndTime = tStartTime.AddSeconds(this.a(tStartTime, false));
+                    DateTime tEndTime = tStartTime.AddSeconds(this.GetStepSeconds(tStartTime, false));
 
                     this.rangeAnchor = tStartTime;
 
@@ -1408,7 +1408,7 @@ namespace Janus.Windows.TimeLine
                     else
                         if (tEndTime >= this.lastDate)
                     {
-                        this.FirstDate = this.firstDate.AddSeconds(this.e(false));
+                        this.FirstDate = this.firstDate.AddSeconds(this.GetStepSeconds(false));
                     }
                     this.selectedRange.Start = tStartTime;
                     this.selectedRange.End = tEndTime;
@@ -1503,7 +1503,7 @@ namespace Janus.Windows.TimeLine
             }
             else if (keyData == (Keys.Tab) && this.calendarFocused)
             {
-                this.ae();
+                this.FocusNextZone();
                 return true;
             }
 
@@ -1515,11 +1515,11 @@ namespace Janus.Windows.TimeLine
             {
                 case (Keys.Alt | Keys.Left):
                 case (Keys.Alt | Keys.Down):
-                    span = new TimeSpan(0, 0, -this.e(true));
+                    span = new TimeSpan(0, 0, -this.GetStepSeconds(true));
                     break;
                 case (Keys.Alt | Keys.Up):
                 case (Keys.Alt | Keys.Right):
-                    span = new TimeSpan(0, 0, this.e(false));
+                    span = new TimeSpan(0, 0, this.GetStepSeconds(false));
                     break;
                 default:
                     break;
@@ -1569,7 +1569,7 @@ namespace Janus.Windows.TimeLine
                 else
                     if (tEndTime >= this.lastDate)
                 {
-                    this.FirstDate = this.firstDate.AddSeconds(this.e(false));
+                    this.FirstDate = this.firstDate.AddSeconds(this.GetStepSeconds(false));
                 }
 
                 this.selectedRange.Start = tStartTime;

@@ -93,7 +93,7 @@ namespace Janus.Windows.TimeLine
                 g.FillRectangle(System.Drawing.Brushes.White, bounds);
                 style.ForeColor = System.Drawing.Color.Black;
             }
-            this.TimeLine.a(g, date, bounds, offset, width, false, style);
+            this.TimeLine.DrawLowerTierLabels(g, date, bounds, offset, width, false, style);
             style.ResetCache();
         }
 		#region Methods
@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine
                 // In monochrome the style's back colour is set to black before the tier is drawn.
                 style.BackColor = System.Drawing.Color.Black;
             }
-            this.TimeLine.a(g, tier, date, bounds, format, style, showWeekNumbers, isTopTier, (float)intervalWidth);
+            this.TimeLine.DrawUpperTierLabels(g, tier, date, bounds, format, style, showWeekNumbers, isTopTier, (float)intervalWidth);
             // The line under each tier separates it from the next one.
             g.DrawLine(pen, bounds.Left, bounds.Bottom, bounds.Right - 1, bounds.Bottom);
             format.Dispose();
@@ -1044,22 +1044,22 @@ namespace Janus.Windows.TimeLine
                     bool needsNewRow = true;
                     foreach (Janus.Windows.TimeLine.Internal.ItemLane lane in lanes)
                     {
-                        if (singleRow || lane.a() <= position)
+                        if (singleRow || lane.GetEnd() <= position)
                         {
                             needsNewRow = false;
                             duration = timeLine.DateTimeToPixelX(startTime, endTime);
                             // The label width in pixels is converted to interval units so it is
                             // comparable with positions.
-                            lane.a(position + timeLine.MeasureString(g, label, item, format, style) / width);
+                            lane.SetEnd(position + timeLine.MeasureString(g, label, item, format, style) / width);
                             item.RealDuration = duration;
                             // The lane end is whichever is further, the label or the bar.
-                            if (duration + position > lane.a())
+                            if (duration + position > lane.GetEnd())
                             {
-                                lane.a(duration + position);
+                                lane.SetEnd(duration + position);
                             }
-                            item.LaneEnd = lane.a();
+                            item.LaneEnd = lane.GetEnd();
                             item.Position = position;
-                            item.Lane = lane.b();
+                            item.Lane = lane.GetIndex();
                             break;
                         }
                     }
@@ -1072,17 +1072,17 @@ namespace Janus.Windows.TimeLine
                             TimeLineGroupRow groupRow = timeLine.GetGroupRow(parent.Node.Item, level, parent.Parent);
                             newRow.GroupRow = groupRow;
                         }
-                        ItemLane newLane = lanes.a();
+                        ItemLane newLane = lanes.AddLane();
                         duration = timeLine.DateTimeToPixelX(startTime, endTime);
-                        newLane.a(position + timeLine.MeasureString(g, label, item, format, style) / width);
+                        newLane.SetEnd(position + timeLine.MeasureString(g, label, item, format, style) / width);
                         item.RealDuration = duration;
-                        if (duration + position > newLane.a())
+                        if (duration + position > newLane.GetEnd())
                         {
-                            newLane.a(duration + position);
+                            newLane.SetEnd(duration + position);
                         }
-                        item.LaneEnd = newLane.a();
+                        item.LaneEnd = newLane.GetEnd();
                         item.Position = position;
-                        item.Lane = newLane.b();
+                        item.Lane = newLane.GetIndex();
                         rows.Add(newRow);
                     }
                 }

@@ -5,8 +5,8 @@ namespace Janus.Windows.TimeLine.Design
 {
 	/// <summary>
 	/// The small list combo of the filter rows (FilterRow): its items, selection and change handler are
-	/// set through a(...), the selected index and item read through c() and d(); a() gives the
-	/// style of its drop-down button.
+	/// set through its Set and Add members, the selected index and item read through GetSelectedIndex
+	/// and GetSelectedItem; GetButtonStyle gives the style of its drop-down button.
 	/// </summary>
 	[System.ComponentModel.ToolboxItem(false)]
 	internal class FilterComboBox : ComboBox
@@ -18,50 +18,50 @@ namespace Janus.Windows.TimeLine.Design
 			this.DropDownStyle = ComboBoxStyle.DropDownList;
 		}
 
-		internal ScrollBarStyle a()
+		internal ScrollBarStyle GetButtonStyle()
 		{
 			return buttonStyle;
 		}
 
-		internal void a(int index)
+		internal void SetSelectedIndex(int index)
 		{
 			this.SelectedIndex = index < this.Items.Count ? index : -1;
 		}
 
-		internal void a(object item)
+		internal void SetSelectedItem(object item)
 		{
 			this.SelectedItem = item;
 		}
 
 		/// <summary>Sets whether the list may be typed into (false) or only chosen from (true).</summary>
-		internal void a(bool listOnly)
+		internal void SetListOnly(bool listOnly)
 		{
 			this.DropDownStyle = listOnly ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown;
 		}
 
-		internal void a(object[] items)
+		internal void SetItems(object[] items)
 		{
 			this.Items.Clear();
 			if (items != null)
 				this.Items.AddRange(items);
 		}
 
-		internal void a(EventHandler handler)
+		internal void AddSelectedIndexChanged(EventHandler handler)
 		{
 			this.SelectedIndexChanged += handler;
 		}
 
-		internal void b(EventHandler handler)
+		internal void RemoveSelectedIndexChanged(EventHandler handler)
 		{
 			this.SelectedIndexChanged -= handler;
 		}
 
-		internal int c()
+		internal int GetSelectedIndex()
 		{
 			return this.SelectedIndex;
 		}
 
-		internal object d()
+		internal object GetSelectedItem()
 		{
 			return this.SelectedItem;
 		}

@@ -119,9 +119,9 @@ namespace Janus.Windows.TimeLine.Design
 		{
 			this.InitializeComponent();
 
-			comboBox4.a(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
-			comboBox6.a(new object[] {FilterRowTexts.EmptyString, FilterRowTexts.NoNegation});
-			comboBox5.a(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
+			comboBox4.SetItems(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
+			comboBox6.SetItems(new object[] {FilterRowTexts.EmptyString, FilterRowTexts.NoNegation});
+			comboBox5.SetItems(new object[] {FilterRowTexts.Conditional, FilterRowTexts.Value});
 
 			FillListControls();
 			FillFilterRow();
@@ -467,20 +467,20 @@ namespace Janus.Windows.TimeLine.Design
 				SelectField(comboBox3, _FilterCondition.ValueField2);
 				textBox0.Text = _FilterCondition.Value1 + FilterRowTexts.EmptyString;
 				textBox1.Text = _FilterCondition.Value2 + FilterRowTexts.EmptyString;
-				comboBox6.a(_FilterCondition.Negation ? 1 : 0);
+				comboBox6.SetSelectedIndex(_FilterCondition.Negation ? 1 : 0);
 			}
 			else
 			{
 				try
 				{
-					comboBox4.a(0);
+					comboBox4.SetSelectedIndex(0);
 					SelectFirstItem(comboBox0);
 					SelectFirstItem(comboBox2);
 					SelectFirstItem(comboBox3);
 					textBox0.Text = FilterRowTexts.EmptyString;
 					textBox1.Text = FilterRowTexts.EmptyString;
 					comboBox1.SelectedValue = -1;
-					comboBox6.a(0);
+					comboBox6.SetSelectedIndex(0);
 				}
 				catch (Exception ex)
 				{
@@ -677,7 +677,7 @@ namespace Janus.Windows.TimeLine.Design
 				else if (c is FilterComboBox)
 				{
 					FilterComboBox jnsi = (FilterComboBox) c;
-					jnsi.b(new EventHandler(LogicalOp_Changed));
+					jnsi.RemoveSelectedIndexChanged(new EventHandler(LogicalOp_Changed));
 					Controls.Remove(jnsi);
 				}
 			}
@@ -813,50 +813,50 @@ namespace Janus.Windows.TimeLine.Design
 			// 
 			// comboBox4
 			// 
-			this.comboBox4.a().ButtonAppearance = Appearance.Flat;
+			this.comboBox4.GetButtonStyle().ButtonAppearance = Appearance.Flat;
 			this.comboBox4.Enabled = false;
 			this.comboBox4.Font = new System.Drawing.Font(FilterRowTexts.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
 			this.comboBox4.Location = new System.Drawing.Point(324, 2);
 			this.comboBox4.Name = FilterRowTexts.ListEntry;
-			this.comboBox4.a(-1);
-			this.comboBox4.a((object)null);
+			this.comboBox4.SetSelectedIndex(-1);
+			this.comboBox4.SetSelectedItem((object)null);
 			this.comboBox4.Size = new System.Drawing.Size(50, 20);
 			this.comboBox4.TabIndex = 25;
 			this.comboBox4.Text = FilterRowTexts.MaxButton;
-			this.comboBox4.a(false);
-			this.comboBox4.a((object[])null);
-			this.comboBox4.a(new EventHandler(this.VR_SelectedValueChanged));
+			this.comboBox4.SetListOnly(false);
+			this.comboBox4.SetItems((object[])null);
+			this.comboBox4.AddSelectedIndexChanged(new EventHandler(this.VR_SelectedValueChanged));
 			// 
 			// comboBox5
 			// 
-			this.comboBox5.a().ButtonAppearance = Appearance.Flat;
+			this.comboBox5.GetButtonStyle().ButtonAppearance = Appearance.Flat;
 			this.comboBox5.Enabled = false;
 			this.comboBox5.Font = new System.Drawing.Font(FilterRowTexts.MicroSoftSans, 6.75F, FontStyle.Regular, GraphicsUnit.Point, ((Byte)(0)));
 			this.comboBox5.Location = new System.Drawing.Point(520, 2);
 			this.comboBox5.Name = "comboBox5";
-			this.comboBox5.a(-1);
-			this.comboBox5.a((object)null);
+			this.comboBox5.SetSelectedIndex(-1);
+			this.comboBox5.SetSelectedItem((object)null);
 			this.comboBox5.Size = new System.Drawing.Size(50, 20);
 			this.comboBox5.TabIndex = 26;
 			this.comboBox5.Text = FilterRowTexts.MaxButton;
-			this.comboBox5.a(false);
-			this.comboBox5.a((object[])null);
+			this.comboBox5.SetListOnly(false);
+			this.comboBox5.SetItems((object[])null);
 			this.comboBox5.Visible = false;
-			this.comboBox5.a(new EventHandler(this.ValueRepresentation_SelectedValueChanged));
+			this.comboBox5.AddSelectedIndexChanged(new EventHandler(this.ValueRepresentation_SelectedValueChanged));
 			// 
 			// comboBox6
 			// 
-			this.comboBox6.a().ButtonAppearance = Appearance.Flat;
+			this.comboBox6.GetButtonStyle().ButtonAppearance = Appearance.Flat;
 			this.comboBox6.Location = new System.Drawing.Point(4, 2);
 			this.comboBox6.Name = "comboBox6";
-			this.comboBox6.a(-1);
-			this.comboBox6.a((object)null);
+			this.comboBox6.SetSelectedIndex(-1);
+			this.comboBox6.SetSelectedItem((object)null);
 			this.comboBox6.Size = new System.Drawing.Size(34, 20);
 			this.comboBox6.TabIndex = 27;
 			this.comboBox6.Text = FilterRowTexts.MaxButton;
-			this.comboBox6.a(false);
-			this.comboBox6.a((object[])null);
-			this.comboBox6.a(new EventHandler(this.LogicalOperator_Changed));
+			this.comboBox6.SetListOnly(false);
+			this.comboBox6.SetItems((object[])null);
+			this.comboBox6.AddSelectedIndexChanged(new EventHandler(this.LogicalOperator_Changed));
 			// 
 			// BackColor
 			// 
@@ -897,8 +897,8 @@ namespace Janus.Windows.TimeLine.Design
 			comboBox5.Visible = op;
 			// The second value box and field combo are shown only for Between and NotBetween, and
 			// only one of them, as chosen by comboBox5.
-			textBox1.Visible = op && comboBox5.c() == 0;
-			comboBox3.Visible = op && comboBox5.c() == 1;
+			textBox1.Visible = op && comboBox5.GetSelectedIndex() == 0;
+			comboBox3.Visible = op && comboBox5.GetSelectedIndex() == 1;
 			this.PerformLayout();
 			this.Changed();
 		}
@@ -1039,9 +1039,9 @@ namespace Janus.Windows.TimeLine.Design
 					comboBox0.Visible = this.show_negation;
 					comboBox1.Visible = this.show_negation;
 					textBox0.Visible = this.show_negation
-						&& comboBox4.c() == 0;
+						&& comboBox4.GetSelectedIndex() == 0;
 					comboBox2.Visible = this.show_negation
-						&& comboBox4.c() == 1;
+						&& comboBox4.GetSelectedIndex() == 1;
 					comboBox4.Visible = this.show_negation;
 					ConditionOperator op = ConditionOperator.Equal;
 					if (comboBox1.SelectedValue != null)
@@ -1277,22 +1277,22 @@ namespace Janus.Windows.TimeLine.Design
 					(TimeLineFilterCondition) cb.Tag;
 				// The combo's Tag holds the child condition whose join operator it edits, not this
 				// row's condition.
-				f.LogicalOperator = (LogicalOperator) cb.d();
+				f.LogicalOperator = (LogicalOperator) cb.GetSelectedItem();
 				this.Changed();
 			}
 		}
 		private FilterComboBox GetLogicalCombo(TimeLineFilterCondition filter)
 		{
 			FilterComboBox jnsi = new FilterComboBox();
-			jnsi.a(true);
-			jnsi.a(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
-			jnsi.a((object) filter.LogicalOperator);
+			jnsi.SetListOnly(true);
+			jnsi.SetItems(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
+			jnsi.SetSelectedItem((object) filter.LogicalOperator);
 			jnsi.Tag = filter;
-			jnsi.a().ButtonAppearance = Appearance.Flat;
+			jnsi.GetButtonStyle().ButtonAppearance = Appearance.Flat;
 			jnsi.Font = comboBox4.Font;
 			jnsi.Size = new System.Drawing.Size(36, 20);
 			jnsi.GotFocus += new EventHandler(Child_GotFocus);
-			jnsi.a(new System.EventHandler(LogicalOp_Changed));
+			jnsi.AddSelectedIndexChanged(new System.EventHandler(LogicalOp_Changed));
 			return jnsi;
 		}
 
@@ -1304,8 +1304,8 @@ namespace Janus.Windows.TimeLine.Design
 		/// <param name="e">Unused.</param>
 		private void VR_SelectedValueChanged(object sender, System.EventArgs e)
 		{
-			textBox0.Visible = comboBox4.c() == 0;
-			comboBox2.Visible = comboBox4.c() == 1;
+			textBox0.Visible = comboBox4.GetSelectedIndex() == 0;
+			comboBox2.Visible = comboBox4.GetSelectedIndex() == 1;
 			// Switching to text clears the field and switching to a field clears the text, so only
 			// one form of the first value is kept in the condition.
 			if (! comboBox2.Visible)
@@ -1323,7 +1323,7 @@ namespace Janus.Windows.TimeLine.Design
 			if (_FilterCondition != null)
 			{
 				// Index 1 of the negation combo means negated; index 0 means not.
-				_FilterCondition.Negation = comboBox6.c() == 1;
+				_FilterCondition.Negation = comboBox6.GetSelectedIndex() == 1;
 				this.Changed();
 			}
 		}
@@ -1336,8 +1336,8 @@ namespace Janus.Windows.TimeLine.Design
 		/// <param name="e">Unused.</param>
 		private void ValueRepresentation_SelectedValueChanged(object sender, System.EventArgs e)
 		{
-			textBox1.Visible = comboBox5.c() == 0;
-			comboBox3.Visible = comboBox5.c() == 1;
+			textBox1.Visible = comboBox5.GetSelectedIndex() == 0;
+			comboBox3.Visible = comboBox5.GetSelectedIndex() == 1;
 			// Same rule for the second value: the representation not shown is cleared.
 			if (! comboBox3.Visible)
 			{

@@ -16,30 +16,30 @@ namespace Janus.Windows.TimeLine.Internal
 			this.index = index;
 		}
 
-		internal double a()
+		internal double GetEnd()
 		{
 			return end;
 		}
 
-		internal void a(double value)
+		internal void SetEnd(double value)
 		{
 			end = value;
 		}
 
-		internal int b()
+		internal int GetIndex()
 		{
 			return index;
 		}
 	}
 
 	/// <summary>
-	/// The lanes of one group, in the order they were opened; a() opens the next one.
+	/// The lanes of one group, in the order they were opened; AddLane opens the next one.
 	/// </summary>
 	internal class ItemLaneCollection : IEnumerable
 	{
 		private ArrayList lanes = new ArrayList();
 
-		internal ItemLane a()
+		internal ItemLane AddLane()
 		{
 			ItemLane lane = new ItemLane(lanes.Count);
 			lanes.Add(lane);
