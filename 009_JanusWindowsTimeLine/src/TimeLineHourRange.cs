@@ -112,9 +112,8 @@ namespace Janus.Windows.TimeLine
 			if (tagValue != null)
 			{
 				if (tagValue.GetType().IsEnum)
-					info.AddValue("Tag.TypeName", tagValue.GetType().FullName);
-				if (tagValue.GetType().IsEnum)
 				{
+					info.AddValue("Tag.TypeName", tagValue.GetType().FullName);
 					info.AddValue("Tag", tagValue);
 				}
 				else
