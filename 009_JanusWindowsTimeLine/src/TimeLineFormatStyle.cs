@@ -933,22 +933,6 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Opacity scales the font size here. For example, 12 pt at opacity 0.5 gives a 6 pt font
-        /// with the family's regular style.
-        /// </summary>
-        private void SetFontWithOpacity(Font f)
-        {
-            if (opacity == 1)
-            {
-                font = f;
-            }
-            else
-            {
-                font = new Font(f.FontFamily, f.Size * opacity);
-            }
-        }
-
-        /// <summary>
         /// Returns the style's font when it has one. Otherwise it builds one from f, and the result
         /// is cached in font, so later calls ignore their argument. f itself is only returned,
         /// never changed, when no flag is set and opacity is 1.
