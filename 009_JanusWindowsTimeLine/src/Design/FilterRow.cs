@@ -819,12 +819,12 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox4.Location = new System.Drawing.Point(324, 2);
 			this.comboBox4.Name = FilterRowTexts.ListEntry;
 			this.comboBox4.SetSelectedIndex(-1);
-			this.comboBox4.SetSelectedItem((object)null);
+			this.comboBox4.SetSelectedItem(null);
 			this.comboBox4.Size = new System.Drawing.Size(50, 20);
 			this.comboBox4.TabIndex = 25;
 			this.comboBox4.Text = FilterRowTexts.MaxButton;
 			this.comboBox4.SetListOnly(false);
-			this.comboBox4.SetItems((object[])null);
+			this.comboBox4.SetItems(null);
 			this.comboBox4.AddSelectedIndexChanged(new EventHandler(this.VR_SelectedValueChanged));
 			// 
 			// comboBox5
@@ -835,12 +835,12 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox5.Location = new System.Drawing.Point(520, 2);
 			this.comboBox5.Name = "comboBox5";
 			this.comboBox5.SetSelectedIndex(-1);
-			this.comboBox5.SetSelectedItem((object)null);
+			this.comboBox5.SetSelectedItem(null);
 			this.comboBox5.Size = new System.Drawing.Size(50, 20);
 			this.comboBox5.TabIndex = 26;
 			this.comboBox5.Text = FilterRowTexts.MaxButton;
 			this.comboBox5.SetListOnly(false);
-			this.comboBox5.SetItems((object[])null);
+			this.comboBox5.SetItems(null);
 			this.comboBox5.Visible = false;
 			this.comboBox5.AddSelectedIndexChanged(new EventHandler(this.ValueRepresentation_SelectedValueChanged));
 			// 
@@ -850,12 +850,12 @@ namespace Janus.Windows.TimeLine.Design
 			this.comboBox6.Location = new System.Drawing.Point(4, 2);
 			this.comboBox6.Name = "comboBox6";
 			this.comboBox6.SetSelectedIndex(-1);
-			this.comboBox6.SetSelectedItem((object)null);
+			this.comboBox6.SetSelectedItem(null);
 			this.comboBox6.Size = new System.Drawing.Size(34, 20);
 			this.comboBox6.TabIndex = 27;
 			this.comboBox6.Text = FilterRowTexts.MaxButton;
 			this.comboBox6.SetListOnly(false);
-			this.comboBox6.SetItems((object[])null);
+			this.comboBox6.SetItems(null);
 			this.comboBox6.AddSelectedIndexChanged(new EventHandler(this.LogicalOperator_Changed));
 			// 
 			// BackColor
@@ -1286,7 +1286,7 @@ namespace Janus.Windows.TimeLine.Design
 			FilterComboBox jnsi = new FilterComboBox();
 			jnsi.SetListOnly(true);
 			jnsi.SetItems(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
-			jnsi.SetSelectedItem((object) filter.LogicalOperator);
+			jnsi.SetSelectedItem(filter.LogicalOperator);
 			jnsi.Tag = filter;
 			jnsi.GetButtonStyle().ButtonAppearance = Appearance.Flat;
 			jnsi.Font = comboBox4.Font;
