@@ -605,9 +605,9 @@ namespace Janus.Windows.TimeLine.Design
 					if (! (FilterCondition.ownerCollection == null) || FilterCondition.Conditions.IndexOf(filter) > 0)
 					{
 						yPos += 2;
-						FilterComboBox jnsi = GetLogicalCombo(filter);
-						jnsi.Location = new Point(comboBox0.Left + 8, yPos);
-						this.Controls.Add(jnsi);
+						FilterComboBox logicalCombo = GetLogicalCombo(filter);
+						logicalCombo.Location = new Point(comboBox0.Left + 8, yPos);
+						this.Controls.Add(logicalCombo);
 						yPos += 22;
 					}
 					// Each child row is a full recursive instance, so nested composites build
@@ -676,9 +676,9 @@ namespace Janus.Windows.TimeLine.Design
 				}
 				else if (c is FilterComboBox)
 				{
-					FilterComboBox jnsi = (FilterComboBox) c;
-					jnsi.RemoveSelectedIndexChanged(new EventHandler(LogicalOp_Changed));
-					Controls.Remove(jnsi);
+					FilterComboBox logicalCombo = (FilterComboBox) c;
+					logicalCombo.RemoveSelectedIndexChanged(new EventHandler(LogicalOp_Changed));
+					Controls.Remove(logicalCombo);
 				}
 			}
 		}
@@ -1235,10 +1235,10 @@ namespace Janus.Windows.TimeLine.Design
 				{
 					if (c is FilterRow)
 					{
-						FilterRow jnsj = ((FilterRow) c).SelectedFilterRow;
-						if (jnsj != null)
+						FilterRow filterRow = ((FilterRow) c).SelectedFilterRow;
+						if (filterRow != null)
 						{
-							return jnsj;
+							return filterRow;
 						}
 					}
 				}
@@ -1283,17 +1283,17 @@ namespace Janus.Windows.TimeLine.Design
 		}
 		private FilterComboBox GetLogicalCombo(TimeLineFilterCondition filter)
 		{
-			FilterComboBox jnsi = new FilterComboBox();
-			jnsi.SetListOnly(true);
-			jnsi.SetItems(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
-			jnsi.SetSelectedItem(filter.LogicalOperator);
-			jnsi.Tag = filter;
-			jnsi.GetButtonStyle().ButtonAppearance = Appearance.Flat;
-			jnsi.Font = comboBox4.Font;
-			jnsi.Size = new System.Drawing.Size(36, 20);
-			jnsi.GotFocus += new EventHandler(Child_GotFocus);
-			jnsi.AddSelectedIndexChanged(new System.EventHandler(LogicalOp_Changed));
-			return jnsi;
+			FilterComboBox logicalCombo = new FilterComboBox();
+			logicalCombo.SetListOnly(true);
+			logicalCombo.SetItems(new object[] {LogicalOperator.And, LogicalOperator.Or, LogicalOperator.Xor});
+			logicalCombo.SetSelectedItem(filter.LogicalOperator);
+			logicalCombo.Tag = filter;
+			logicalCombo.GetButtonStyle().ButtonAppearance = Appearance.Flat;
+			logicalCombo.Font = comboBox4.Font;
+			logicalCombo.Size = new System.Drawing.Size(36, 20);
+			logicalCombo.GotFocus += new EventHandler(Child_GotFocus);
+			logicalCombo.AddSelectedIndexChanged(new System.EventHandler(LogicalOp_Changed));
+			return logicalCombo;
 		}
 
 		/// <summary>
@@ -1394,11 +1394,11 @@ namespace Janus.Windows.TimeLine.Design
 				{
 					if (c is FilterRow)
 					{
-						FilterRow jnsj = (FilterRow) c;
-						jnsj.SelectedFilterCondition = value;
+						FilterRow filterRow = (FilterRow) c;
+						filterRow.SelectedFilterCondition = value;
 						// Stops once a child took the selection; children that do not hold the
 						// condition leave it unselected.
-						if (jnsj.CurrentSelected)
+						if (filterRow.CurrentSelected)
 						{
 							break;
 						}
