@@ -401,23 +401,23 @@ namespace Janus.Windows.Common.Layouts
                                     xmlWriter.WriteStartAttribute(ValueKindAttribute, null);
                                     xmlWriter.WriteString(ImageValueKind);
                                     xmlWriter.WriteEndAttribute();
-                                    MemoryStream mainStream = new MemoryStream();
-                                    MemoryStream alphaStream = SaveImage((System.Drawing.Image)value, mainStream);
-                                    if (alphaStream != null)
+                                    MemoryStream alphaStream = new MemoryStream();
+                                    MemoryStream mainStream = SaveImage((System.Drawing.Image)value, alphaStream);
+                                    if (mainStream != null)
                                     {
-                                        if (mainStream.Length > 0)
+                                        if (alphaStream.Length > 0)
                                         {
                                             xmlWriter.WriteStartElement(AlphaDataElement);
-                                            xmlWriter.WriteBase64(mainStream.ToArray(), 0, (int)mainStream.Length);
+                                            xmlWriter.WriteBase64(alphaStream.ToArray(), 0, (int)alphaStream.Length);
                                             xmlWriter.WriteEndElement();
                                         }
                                         xmlWriter.WriteStartElement(ImageDataElement);
-                                        xmlWriter.WriteBase64(alphaStream.ToArray(), 0, (int)alphaStream.Length);
+                                        xmlWriter.WriteBase64(mainStream.ToArray(), 0, (int)mainStream.Length);
                                         xmlWriter.WriteEndElement();
-                                        alphaStream.Close();
-                                        alphaStream = null;
+                                        mainStream.Close();
+                                        mainStream = null;
                                     }
-                                    mainStream.Close();
+                                    alphaStream.Close();
                                 }
                                 else if (this.saveRuntimeObjects && value is System.Drawing.Icon)
                                 {
@@ -884,20 +884,20 @@ namespace Janus.Windows.Common.Layouts
                 {
                     return (Image)ParseValue(node.FirstChild.Value);
                 }
-                XmlNode mainImageNode = JanusLayoutMerger.GetNamedNode(node, AlphaDataElement, null);
-                XmlNode alphaNode = JanusLayoutMerger.GetNamedNode(node, ImageDataElement, null);
+                XmlNode alphaNode = JanusLayoutMerger.GetNamedNode(node, AlphaDataElement, null);
+                XmlNode mainImageNode = JanusLayoutMerger.GetNamedNode(node, ImageDataElement, null);
 
                 byte[] alphaByteArray = null;
                 MemoryStream mainStream = null;
 
-                if (mainImageNode != null)
-                {
-                    alphaByteArray = Convert.FromBase64String(mainImageNode.FirstChild.Value);
-                }
-
                 if (alphaNode != null)
                 {
-                    byte[] mainByteArray = Convert.FromBase64String(alphaNode.FirstChild.Value);
+                    alphaByteArray = Convert.FromBase64String(alphaNode.FirstChild.Value);
+                }
+
+                if (mainImageNode != null)
+                {
+                    byte[] mainByteArray = Convert.FromBase64String(mainImageNode.FirstChild.Value);
                     mainStream = new MemoryStream(mainByteArray, 0, mainByteArray.Length);
                     mainByteArray = null;
                 }
