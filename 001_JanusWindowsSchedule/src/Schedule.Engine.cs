@@ -463,7 +463,7 @@ namespace Janus.Windows.Schedule
 		private string S() { return ""; }
 		#endregion
 
-		#region keyboard and editor helpers (Schedule.5)
+		#region keyboard and editor helpers (Schedule.MouseAndEditing)
 		/// Tab between appointments is not handled here; the key goes to the form.
 		private bool b(Keys key) { return false; }
 		/// Keys that only move the caret are handled by the caller.
@@ -481,7 +481,7 @@ namespace Janus.Windows.Schedule
 		private void a(JNSAJ header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
 		#endregion
 
-		#region data binding helpers (Schedule.7, Schedule.9)
+		#region data binding helpers (Schedule.DataBinding, Schedule.DataFields)
 		/// Reads the appointments of the bound list again, with the column descriptors of the current members.
 		private void LoadAppointments() { this.BindingFieldsChanged(); this.RefreshData(); }
 		/// Wires a currency manager: it becomes the list the appointments are read from.
