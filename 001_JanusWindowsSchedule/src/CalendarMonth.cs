@@ -5,7 +5,7 @@ using System.Globalization;
 namespace Janus.Windows.Schedule
 {
 	/// <summary>
-	/// The members the Calendar calls on a month (JNSV.cs holds the rest): its header box, the
+	/// The members the Calendar calls on a month (CalendarMonth.Grid.cs holds the rest): its header box, the
 	/// weekday header row, six weeks of day cells laid out from the cell size the Calendar measures
 	/// (a week-number column at the left), the month and year it shows and its range of dates.
 	/// </summary>
@@ -167,7 +167,7 @@ namespace Janus.Windows.Schedule
 		}
 	}
 
-	/// <summary>The members the Calendar calls on a day cell (JNSW.cs holds the rest).</summary>
+	/// <summary>The members the Calendar calls on a day cell (CalendarDay.cs holds the rest).</summary>
 	internal partial class CalendarDay
 	{
 		private bool visible = true;

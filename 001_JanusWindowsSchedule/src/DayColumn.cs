@@ -5,7 +5,7 @@ using System.Drawing;
 namespace Janus.Windows.Schedule
 {
 	/// <summary>
-	/// The members the Schedule and its print document call on a day column (JNSAA.cs holds its
+	/// The members the Schedule and its print document call on a day column (DayColumn.State.cs holds its
 	/// state): its date, owner, style, bounds, index in its collection, printed page and whether
 	/// appointments did not fit in it.
 	/// </summary>
