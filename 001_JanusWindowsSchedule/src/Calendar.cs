@@ -484,7 +484,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.headerFont == null)
 				{
-					Control c = JNSAD.azd(this);
+					Control c = Utilities.azd(this);
 					if (c == null)
 						return Control.DefaultFont;
 					else	
@@ -800,7 +800,7 @@ namespace Janus.Windows.Schedule
 
 					#region Dibujo del rectángulo
 					Pen penDraw = new Pen(SystemColors.Highlight);
-					JNSAD.a(g, penDraw, dayMouse.Bounds);
+					Utilities.a(g, penDraw, dayMouse.Bounds);
 					penDraw.Dispose();
 					penDraw = null;
 					#endregion
@@ -985,12 +985,12 @@ namespace Janus.Windows.Schedule
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
                     penBackQuilt = new Pen(this.office2003.n);
-                    rc = JNSAD.a(graphics,penBackQuilt,rc);
+                    rc = Utilities.a(graphics,penBackQuilt,rc);
                     penBackQuilt.Dispose();
                     penBackQuilt = null;
                     return;
                 }
-                rc = JNSAD.FillRectangle(graphics, this.office2003.FillBrush(), rc);
+                rc = Utilities.FillRectangle(graphics, this.office2003.FillBrush(), rc);
                 return;
             }
 
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.Schedule
             Pen penBasicQuilt = null;
 
             if(this.BorderStyleFinal == Janus.Windows.Schedule.BorderStyle.Flat)
-                JNSAD.a(graphics, penBackQuilt, rc);
+                Utilities.a(graphics, penBackQuilt, rc);
             else if (this.BorderStyleFinal != Janus.Windows.Schedule.BorderStyle.None)
             {
                 switch (this.BorderStyleFinal)
@@ -1209,15 +1209,15 @@ namespace Janus.Windows.Schedule
 				{
 					if (backgroundImageDrawMode == ImageDrawMode.Centered)
 					{
-						JNSAD.b(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.b(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Stretched)
 					{
-						JNSAD.c(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.c(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Tiled)
 					{
-						JNSAD.a(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.a(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 				}
 				

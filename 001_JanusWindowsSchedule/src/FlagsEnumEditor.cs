@@ -173,34 +173,34 @@ namespace Janus.Windows.Schedule
             object colItem = (object)cbl.Items[e.Index];
             if (colItem.GetType() == typeof(ThemedArea) || colItem.GetType() == typeof(AllowAppointmentDrag))
             {
-                // Items are compared through JNSAD.Compare against the stored none/all values of
+                // Items are compared through Utilities.Compare against the stored none/all values of
                 // the enum being edited.
-                if (JNSAD.a(_allValue, colItem,null) == 0)
+                if (Utilities.a(_allValue, colItem,null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (JNSAD.a(cbl.Items[i],_noneValue,null)==0)
+                            if (Utilities.a(cbl.Items[i],_noneValue,null)==0)
                             {
                                 // SetItemChecked inside ItemCheck raises this handler again for
                                 // each item; those nested calls land in the branches below.
                                 cbl.SetItemChecked(i, false);
                             }
-                            else if (JNSAD.a(cbl.Items[i], _allValue, null) != 0)
+                            else if (Utilities.a(cbl.Items[i], _allValue, null) != 0)
                             {
                                 cbl.SetItemChecked(i, true);
                             }
                         }
                     }
                 }
-                else if (JNSAD.a(colItem, _noneValue, null) == 0)
+                else if (Utilities.a(colItem, _noneValue, null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (JNSAD.a(cbl.Items[i],_noneValue,null) != 0)
+                            if (Utilities.a(cbl.Items[i],_noneValue,null) != 0)
                             {
                                 cbl.SetItemChecked(i, false);
                             }

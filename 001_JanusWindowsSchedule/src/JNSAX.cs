@@ -42,7 +42,7 @@ namespace Janus.Windows.Schedule
 			// HWND_TOPMOST with no move, no size and show window.
 			JNSAN.SetWindowPos(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
 			base.Location		= pt;		
-			JNSAD.b(this, true);
+			Utilities.b(this, true);
 		}
 
 		internal override void UnDrop(bool cancel)
@@ -51,7 +51,7 @@ namespace Janus.Windows.Schedule
 			// The saved handle is restored, undoing what was set at drop time.
 			JNSAN.SetParent(Handle, lp_hWndOld);
 			_timer.Enabled			= false;
-			JNSAD.b(this, false);
+			Utilities.b(this, false);
 			_isDropped					= false;
 			if (_selectionCallback != null)
 				_selectionCallback(_SelectedValue);

@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
 				// back. This happens only once after a mouse-up.
 				if (m_bRestore && msg.LParam == IntPtr.Zero && Visible)
 				{
-					JNSAD.b(this, true);
+					Utilities.b(this, true);
 					m_bRestore = false;
 					return;
 				}
@@ -112,7 +112,7 @@ namespace Janus.Windows.Schedule
 			ww				= false;
 			Hide();
 			JNSAN.azj(Handle, lp_hWndActive);
-			JNSAD.b(this, false);
+			Utilities.b(this, false);
 			lp_hWndActive = IntPtr.Zero;
 		}
 
@@ -143,7 +143,7 @@ namespace Janus.Windows.Schedule
 		private void OnUpdate(object sender, EventArgs e)
 		{
 			if (Visible)
-				JNSAD.b(this, true);
+				Utilities.b(this, true);
 			Timer tm = (Timer)sender;
 			tm.Dispose();
 			if (m_tmUpdate == tm)

@@ -655,9 +655,9 @@ namespace Janus.Windows.Schedule
 		{
 			// Calc default values for monthly patterns
 			dayOfMonth = date.Day;
-			dayOfWeek = JNSAD.a(date.DayOfWeek);
+			dayOfWeek = Utilities.a(date.DayOfWeek);
 			monthOfYear = date.Month;
-			occurrenceInMonth = JNSAD.aze(date, dayOfWeek);
+			occurrenceInMonth = Utilities.aze(date, dayOfWeek);
 		}
 		
 		internal string RecurrencePatternSerialized()

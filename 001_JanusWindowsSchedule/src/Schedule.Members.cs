@@ -288,13 +288,13 @@ namespace Janus.Windows.Schedule
 		/// <summary>The day of the week of a ScheduleDayOfWeek flag, as a number (Sunday 0).</summary>
 		internal int GetDay(ScheduleDayOfWeek day)
 		{
-			return (int)JNSAD.a(day);
+			return (int)Utilities.a(day);
 		}
 
 		/// <summary>The ScheduleDayOfWeek flag of a date's day.</summary>
 		internal ScheduleDayOfWeek GetDayKey(DateTime date)
 		{
-			return JNSAD.a(date.DayOfWeek);
+			return Utilities.a(date.DayOfWeek);
 		}
 
 		/// <summary>The position of a day of the week in the Schedule's week.</summary>

@@ -513,7 +513,7 @@ namespace Janus.Windows.Schedule
 				}
 				editedAppointment = null;
 				Invalidate(true);
-				JNSAD.a(this);
+				Utilities.a(this);
 			}
 		}
 
@@ -565,7 +565,7 @@ namespace Janus.Windows.Schedule
 				appointmentEditor.solteza_vTextbox.Text = text;
 				((TextBoxBase)appointmentEditor.solteza_vTextbox).SelectionStart = text.Length;
 				((TextBoxBase)appointmentEditor.solteza_vTextbox).ScrollToCaret();
-				JNSAD.a(appointmentEditor.solteza_vTextbox);
+				Utilities.a(appointmentEditor.solteza_vTextbox);
 			}
 			else
 			{
@@ -591,7 +591,7 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					JNSAD.a(appointmentEditor.solteza_vTextbox);
+					Utilities.a(appointmentEditor.solteza_vTextbox);
 				}
 				return !validatingAppointmentTextEventArgs.Cancel;
 			}
@@ -1103,7 +1103,7 @@ namespace Janus.Windows.Schedule
 				{
 					mouseCaptured = true;
 					bool allowDrop = AllowDrop;
-					JNSAD.a((Control)this, true);
+					Utilities.a((Control)this, true);
 					autoScrollAnchor = System.Drawing.Point.Empty;
 					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
 					// restored after it.
@@ -1114,7 +1114,7 @@ namespace Janus.Windows.Schedule
 						// example, (500 - (54 - 4)) / 90 gives 5.
 						DayColumns = (GetClientRight() - (dayAreaLeft - 4)) / lastGuideSpacing;
 					}
-					JNSAD.a((Control)this, allowDrop);
+					Utilities.a((Control)this, allowDrop);
 					Invalidate(true);
 					mouseCaptured = false;
 					mouseDownPoint = System.Drawing.Point.Empty;
@@ -1301,7 +1301,7 @@ namespace Janus.Windows.Schedule
 				((ScrollableBase)ownerDropDown).a(false);
 			}
 			ownerDropDown.Drop(bounds, this, visibleOwners, rowHeight);
-			JNSAD.b(ownerDropDown, activate);
+			Utilities.b(ownerDropDown, activate);
 		}
 
 		/// <summary>

@@ -714,31 +714,31 @@ namespace Janus.Windows.Schedule
                 case ConditionOperator.Equal:
                     // Only Equal passes the field's case-insensitivity flag, so NotEqual and the
                     // ordering operators may compare case differently.
-                    return JNSAD.a(valueRow, value1, null, field.CompareIgnoreCase) == 0;
+                    return Utilities.a(valueRow, value1, null, field.CompareIgnoreCase) == 0;
                 case ConditionOperator.NotEqual:
-                    return JNSAD.a(valueRow, value1, null) != 0;
+                    return Utilities.a(valueRow, value1, null) != 0;
                 case ConditionOperator.Between:
                     // Between includes both ends. For example, with values 1 and 5, both 1 and 5
                     // match and 6 does not. NotBetween is its exact complement.
-                    return (JNSAD.a(valueRow, value1, null) >= 0) && JNSAD.a(valueRow, value2, null) <= 0;
+                    return (Utilities.a(valueRow, value1, null) >= 0) && Utilities.a(valueRow, value2, null) <= 0;
                 case ConditionOperator.Contains:
-                    return JNSAD.a(valueRow, value1);
+                    return Utilities.a(valueRow, value1);
                 case ConditionOperator.EndsWith:
-                    return JNSAD.b(valueRow, value1);
+                    return Utilities.b(valueRow, value1);
                 case ConditionOperator.BeginsWith:
-                    return JNSAD.c(valueRow, value1);
+                    return Utilities.c(valueRow, value1);
                 case ConditionOperator.GreaterThan:
-                    return JNSAD.a(valueRow, value1, null) > 0;
+                    return Utilities.a(valueRow, value1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return JNSAD.a(valueRow, value1, null) >= 0;
+                    return Utilities.a(valueRow, value1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return JNSAD.a(valueRow, value1, null) < 0;
+                    return Utilities.a(valueRow, value1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return JNSAD.a(valueRow, value1, null) <= 0;
+                    return Utilities.a(valueRow, value1, null) <= 0;
                 case ConditionOperator.NotBetween:
-                    return (JNSAD.a(valueRow, value1, null) < 0) || (JNSAD.a(valueRow, value2, null) > 0);
+                    return (Utilities.a(valueRow, value1, null) < 0) || (Utilities.a(valueRow, value2, null) > 0);
                 case ConditionOperator.NotContains:
-                    return !JNSAD.a(valueRow, value1);
+                    return !Utilities.a(valueRow, value1);
                 // Operators not handled here make the condition fail.
                 default:
                     return false;

@@ -1158,7 +1158,7 @@ namespace Janus.Windows.Schedule
 			format.LineAlignment = StringAlignment.Center;
 			format.Trimming = StringTrimming.EllipsisCharacter;
 			if(grayShading == false)
-				JNSAD.a(g, Pens.Black, headerPlacement);
+				Utilities.a(g, Pens.Black, headerPlacement);
 			else
 			{
 				Brush b = headerStyle.GetBackgroundBrush(headerPlacement);
@@ -1330,9 +1330,9 @@ namespace Janus.Windows.Schedule
 				allDayStyle.DisposeResources();
 			}
 			if(grayShading)
-				JNSAD.a(g, SystemPens.ControlDark, frame);
+				Utilities.a(g, SystemPens.ControlDark, frame);
 			else
-				JNSAD.a(g, Pens.Black, frame);
+				Utilities.a(g, Pens.Black, frame);
 		}
 
 		private DayHeader GetDateHeader(DayViewHeaderArea headers, DateTime date)

@@ -70,7 +70,7 @@ namespace Janus.Windows.Schedule.EditControls
 
          // Paint border
 
-         JNSAD.a( e.Graphics, SystemPens.ControlDark, bounds );
+         Utilities.a( e.Graphics, SystemPens.ControlDark, bounds );
 
          bounds.Inflate( -4, -4 );
 

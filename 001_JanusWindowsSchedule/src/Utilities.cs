@@ -12,7 +12,7 @@ using System.Security.Permissions;
 
 namespace Janus.Windows.Schedule
 {
-    internal class JNSAD
+    internal class Utilities
     {
         internal static Graphics a(IntPtr hdc)
         {
@@ -148,14 +148,14 @@ namespace Janus.Windows.Schedule
             for (int index = startDay; index < 7; ++index)
             {
                 DayOfWeek dayOfWeek = (DayOfWeek)index;
-                ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dayOfWeek);
+                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dayOfWeek);
                 if ((daysOfWeek & scheduleDayOfWeek) != 0)
                     return dayOfWeek;
             }
             for (int index = 0; index < startDay; ++index)
             {
                 DayOfWeek dayOfWeek = (DayOfWeek)index;
-                ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dayOfWeek);
+                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dayOfWeek);
                 if ((daysOfWeek & scheduleDayOfWeek) != 0)
                     return dayOfWeek;
             }
@@ -188,14 +188,14 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal static bool a(DateTime weekDate, DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
-            DateTime dateTime1 = JNSAD.a(weekDate, daysOfWeek).AddDays(7.0);
+            DateTime dateTime1 = Utilities.a(weekDate, daysOfWeek).AddDays(7.0);
             DateTime dateTime2 = date.Date;
             return dateTime1.Date > dateTime2;
         }
 
         /// <summary>
         /// Finds the date in the month of date that is the given occurrence of a day in daysOfWeek.
-        /// Days that fall in the same week as the last counted day, per JNSAD.a(weekDate, date,
+        /// Days that fall in the same week as the last counted day, per Utilities.a(weekDate, date,
         /// weekDays), share one count, so several flagged days in one week count once.
         /// </summary>
         internal static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, OccurrenceInMonth occurrence, ScheduleDayOfWeek weekDays)
@@ -213,11 +213,11 @@ namespace Janus.Windows.Schedule
             for (int days = 0; days < daysInMonth; ++days)
             {
                 date = dateTime1.AddDays((double)days);
-                if ((JNSAD.a(date.DayOfWeek) & daysOfWeek) != 0)
+                if ((Utilities.a(date.DayOfWeek) & daysOfWeek) != 0)
                 {
                     // A new count starts only on the first match or once the date reaches seven
                     // days past the week start of the last counted day.
-                    if (dateTime3 == DateTime.MinValue || !JNSAD.a(dateTime3, date, weekDays))
+                    if (dateTime3 == DateTime.MinValue || !Utilities.a(dateTime3, date, weekDays))
                     {
                         ++num;
                         dateTime3 = date;
@@ -254,7 +254,7 @@ namespace Janus.Windows.Schedule
             for (int days = 0; days <= daysInMonth; ++days)
             {
                 DateTime dateTime2 = dateTime1.AddDays((double)days);
-                if ((JNSAD.a(dateTime2.DayOfWeek) & daysOfWeek) != 0)
+                if ((Utilities.a(dateTime2.DayOfWeek) & daysOfWeek) != 0)
                 {
                     ++num;
                     if (dateTime2 == date.Date)
@@ -294,7 +294,7 @@ namespace Janus.Windows.Schedule
         public static bool a(DateRange dateRange, ScheduleDayOfWeek daysOfWeek, TimeSpan workTimeStart, TimeSpan workTimeEnd)
         {
             // Only the start day's weekday is checked against daysOfWeek.
-            ScheduleDayOfWeek scheduleDayOfWeek = JNSAD.a(dateRange.Start.DayOfWeek);
+            ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dateRange.Start.DayOfWeek);
             if ((daysOfWeek & scheduleDayOfWeek) != 0)
             {
                 // A range of one day or longer counts as within work hours without any time check.
@@ -372,7 +372,7 @@ namespace Janus.Windows.Schedule
                 return bounds;
             Pen pen = (Pen)null;
             if (borderStyle == BorderStyle.Flat)
-                return JNSAD.a(graphics, style.GetControlDarkPen(), bounds);
+                return Utilities.a(graphics, style.GetControlDarkPen(), bounds);
             switch (borderStyle)
             {
                 case BorderStyle.RaisedLight3D:
@@ -519,7 +519,7 @@ namespace Janus.Windows.Schedule
 
         public static int a(object value1, object value2, IComparer comparer)
         {
-            return JNSAD.a(value1, value2, comparer, true);
+            return Utilities.a(value1, value2, comparer, true);
         }
 
         /// <summary>
