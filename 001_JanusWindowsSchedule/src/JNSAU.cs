@@ -40,32 +40,32 @@ namespace Janus.Windows.Schedule
         {
             this.rightImage = rightImage;
             this.leftImage = leftImage;
-            IntPtr intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
-            int i = JNSAN.GetThemeSysColor(intPtr, 15);
+            IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
+            int i = NativeMethods.GetThemeSysColor(intPtr, 15);
             this.att = ColorTranslator.FromOle(i);
-            i = JNSAN.GetThemeSysColor(intPtr, 18);
+            i = NativeMethods.GetThemeSysColor(intPtr, 18);
             this.f = color;
-            JNSAN.GetThemeColor(intPtr, 1, 1, 0xeef, ref i);
+            NativeMethods.GetThemeColor(intPtr, 1, 1, 0xeef, ref i);
             // The OLE value from the theme query replaces i before this line, so g gets the theme
             // colour and never the raw value read from index 18.
             this.g = ColorTranslator.FromOle(i);
             this.atv = SystemColors.ControlLightLight;
             this.atw = SystemColors.ControlDark;
-            JNSAN.GetThemeColor(intPtr, 1, 1, 0xeee, ref i);
+            NativeMethods.GetThemeColor(intPtr, 1, 1, 0xeee, ref i);
             this.atu = ColorTranslator.FromOle(i);
-            int color2 = JNSAN.GetThemeSysColor(intPtr, 13);
+            int color2 = NativeMethods.GetThemeSysColor(intPtr, 13);
             Color color3 = ColorTranslator.FromOle(color2);
             // Each theme handle is released before the next one is opened, so only one handle is
             // ever held at a time.
-            JNSAN.CloseThemeData(ref intPtr);
-            intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒮᓁᒹᒵᒸᒻᒮᒻᒫᒪᒻ"));
-            JNSAN.GetThemeColor(intPtr, 1, 1, 0xee2, ref i);
+            NativeMethods.CloseThemeData(ref intPtr);
+            intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒮᓁᒹᒵᒸᒻᒮᒻᒫᒪᒻ"));
+            NativeMethods.GetThemeColor(intPtr, 1, 1, 0xee2, ref i);
             this.ats = ColorTranslator.FromOle(i);
-            JNSAN.CloseThemeData(ref intPtr);
-            intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒬᓘᓖᓋᓘᒫᓘᓡ"));
-            JNSAN.GetThemeColor(intPtr, 1, 1, 0xed9, ref i);
+            NativeMethods.CloseThemeData(ref intPtr);
+            intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒬᓘᓖᓋᓘᒫᓘᓡ"));
+            NativeMethods.GetThemeColor(intPtr, 1, 1, 0xed9, ref i);
             this.h = ColorTranslator.FromOle(i);
-            JNSAN.CloseThemeData(ref intPtr);
+            NativeMethods.CloseThemeData(ref intPtr);
             // The base colour picks one of three fixed palettes by exact RGB match; any other
             // colour leaves j, p, q, r, n and o as default (empty) colours, so the Office2003 path
             // then paints with them.
@@ -106,10 +106,10 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public static Color bbb()
         {
-            IntPtr intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
-            int col = JNSAN.GetThemeSysColor(intPtr, 13);
+            IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
+            int col = NativeMethods.GetThemeSysColor(intPtr, 13);
             Color color = ColorTranslator.FromOle(col);
-            JNSAN.CloseThemeData(ref intPtr);
+            NativeMethods.CloseThemeData(ref intPtr);
             if (color.R == 0x31 && color.G == 0x6a && color.B == 0xc5)
             {
                 return Color.FromArgb(0x7b, 0xa4, 0xe0);

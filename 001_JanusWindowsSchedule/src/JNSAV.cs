@@ -23,10 +23,10 @@ namespace Janus.Windows.Schedule
                 }
                 if (d())
                 {
-                    IntPtr intPtr = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
-                    int col = JNSAN.GetThemeSysColor(intPtr, 13);
+                    IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
+                    int col = NativeMethods.GetThemeSysColor(intPtr, 13);
                     Color color = ColorTranslator.FromOle(col);
-                    JNSAN.CloseThemeData(ref intPtr);
+                    NativeMethods.CloseThemeData(ref intPtr);
                     intPtr = IntPtr.Zero;
                     if (color.R == 0x31 && color.G == 0x6a && color.B == 0xc5)
                     {
@@ -101,9 +101,9 @@ namespace Janus.Windows.Schedule
                 {
                     return false;
                 }
-                IntPtr intPtr = JNSAN.GetDC(IntPtr.Zero);
-                int cx = JNSAN.GetDeviceCaps(intPtr, 12);
-                JNSAN.ReleaseDC(IntPtr.Zero, intPtr);
+                IntPtr intPtr = NativeMethods.GetDC(IntPtr.Zero);
+                int cx = NativeMethods.GetDeviceCaps(intPtr, 12);
+                NativeMethods.ReleaseDC(IntPtr.Zero, intPtr);
                 if (cx < 16)
                 {
                     return false;
@@ -142,9 +142,9 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private static bool d()
         {
-            int num = JNSAN.GetThemeAppProperties();
+            int num = NativeMethods.GetThemeAppProperties();
             bool flag = (num & 1) != 0;
-            return flag && JNSAN.IsAppThemed();
+            return flag && NativeMethods.IsAppThemed();
         }
 
         /// <summary>
@@ -153,14 +153,14 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public static bool a(Graphics graphics, Rectangle r, int part, int state)
         {
-            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
+            IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
-            JNSAN.DrawThemeBackground(hTheme, hdc, part, state, rect, rect);
+            NativeMethods.RECT rect = NativeMethods.RECT.FromRectangle(r);
+            NativeMethods.DrawThemeBackground(hTheme, hdc, part, state, rect, rect);
             // The assert covers only ReleaseHdc; the drawing call above runs without it.
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
@@ -171,19 +171,19 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.CloseThemeData(ref hTheme);
+            NativeMethods.CloseThemeData(ref hTheme);
             return true;
         }
 
         public static bool a(Graphics graphics, Rectangle r, bool focus)
         {
-            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒽᒻᒮᒮᒿᒲᒮᓀ"));
+            IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒽᒻᒮᒮᒿᒲᒮᓀ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
+            NativeMethods.RECT rect = NativeMethods.RECT.FromRectangle(r);
             int state;
             if (focus)
             {
@@ -193,7 +193,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            JNSAN.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
+            NativeMethods.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
@@ -203,19 +203,19 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.CloseThemeData(ref hTheme);
+            NativeMethods.CloseThemeData(ref hTheme);
             return true;
         }
 
         public static bool a(Graphics graphics, Rectangle r, bool focus, bool hot)
         {
-            IntPtr hTheme = JNSAN.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
+            IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
             if (hTheme == IntPtr.Zero)
             {
                 return false;
             }
             IntPtr hdc = graphics.GetHdc();
-            JNSAN.RECT rect = JNSAN.RECT.FromRectangle(r);
+            NativeMethods.RECT rect = NativeMethods.RECT.FromRectangle(r);
             int state;
             if (focus)
             {
@@ -225,7 +225,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            JNSAN.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
+            NativeMethods.DrawThemeBackground(hTheme, hdc, 2, state, rect, rect);
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
@@ -235,7 +235,7 @@ namespace Janus.Windows.Schedule
             {
                 CodeAccessPermission.RevertAssert();
             }
-            JNSAN.CloseThemeData(ref hTheme);
+            NativeMethods.CloseThemeData(ref hTheme);
             return true;
         }
 

@@ -259,7 +259,7 @@ namespace Janus.Windows.Schedule
 			if (_mszRealTipWindow.Width == 0)
 			{
 				IntPtr hWnd		= IntPtr.Zero;
-				IntPtr hDC 		= JNSAN.GetDC(hWnd);
+				IntPtr hDC 		= NativeMethods.GetDC(hWnd);
 				Graphics dc		= Utilities.a(hDC);
 
 				SizeF sz		= dc.MeasureString(m_strTipText, font, 0);
@@ -269,19 +269,19 @@ namespace Janus.Windows.Schedule
 				_mszRealTipWindow.Width +=1;
 
 				dc.Dispose();
-				JNSAN.ReleaseDC(hWnd, hDC);
+				NativeMethods.ReleaseDC(hWnd, hDC);
 			}
 			else
 			{ // if the tooltip has width, but no height calculate the height from the width.
 				if (_mszRealTipWindow.Height == 0)
 				{
 					IntPtr hWnd = IntPtr.Zero;
-					IntPtr hDC = JNSAN.GetDC(hWnd);
+					IntPtr hDC = NativeMethods.GetDC(hWnd);
 					Graphics dc = Utilities.a(hDC);
 
 					_mszRealTipWindow.Height = (int)dc.MeasureString(m_strTipText, font, _mszRealTipWindow.Width).Height + 1;
 					dc.Dispose();
-					JNSAN.ReleaseDC(hWnd, hDC);
+					NativeMethods.ReleaseDC(hWnd, hDC);
 				}
 			}
 
@@ -354,7 +354,7 @@ namespace Janus.Windows.Schedule
 			CreateHandle(cp);
 			
 			// The window is shown without activation so the owner keeps focus.
-			JNSAN.ShowWindow(Handle, SW_SHOWNOACTIVATE);
+			NativeMethods.ShowWindow(Handle, SW_SHOWNOACTIVATE);
 
 			// Fade starts at opacity 20 and climbs in OnFade.
 			if (m_bCapture && m_bFade)
@@ -411,7 +411,7 @@ namespace Janus.Windows.Schedule
 		private void Create()
 		{
 			CreateTipWindow();
-			JNSAN.SetCursor(JNSAN.LoadCursor(IntPtr.Zero, IDC_ARROW));
+			NativeMethods.SetCursor(NativeMethods.LoadCursor(IntPtr.Zero, IDC_ARROW));
 			m_bShown		= true;
 		}
 
@@ -443,7 +443,7 @@ namespace Janus.Windows.Schedule
 				if (screenLocation.Equals(m_ptLocation))
 					return;
 				m_ptLocation = screenLocation;
-				JNSAN.SetWindowPos(Handle, IntPtr.Zero, screenLocation.X, screenLocation.Y, 0, 0, 0x211 /* SWP_NOOWNERZORDER | SWP_NOACTIVATE | SWP_NOSIZE */);
+				NativeMethods.SetWindowPos(Handle, IntPtr.Zero, screenLocation.X, screenLocation.Y, 0, 0, 0x211 /* SWP_NOOWNERZORDER | SWP_NOACTIVATE | SWP_NOSIZE */);
 				// A layered window does not repaint on move, so its image is pushed again.
 				if (m_bCapture)
 					DrawInk(m_ptLocation);
@@ -474,7 +474,7 @@ namespace Janus.Windows.Schedule
 
 			if (m_bShown)
 			{
-				JNSAN.ShowWindow(Handle, SW_HIDE);
+				NativeMethods.ShowWindow(Handle, SW_HIDE);
 				DestroyHandle();
 			}
 			// The message filter is removed shortly after on a 10ms timer rather than here. Hide
@@ -516,7 +516,7 @@ namespace Janus.Windows.Schedule
 		
 			if (m_bShown)
 			{
-				JNSAN.ShowWindow(Handle, SW_HIDE);
+				NativeMethods.ShowWindow(Handle, SW_HIDE);
 				DestroyHandle();
 				if (m_timerDelay != null)
 				{
@@ -611,7 +611,7 @@ namespace Janus.Windows.Schedule
 					return;
 
 				case 0x0020://WM_SETCURSOR
-					JNSAN.SetCursor(JNSAN.LoadCursor(IntPtr.Zero, IDC_ARROW));
+					NativeMethods.SetCursor(NativeMethods.LoadCursor(IntPtr.Zero, IDC_ARROW));
 					return;
 
 				case 0x0084://WM_NCHITTEST
@@ -646,34 +646,34 @@ namespace Janus.Windows.Schedule
 			Rectangle rect =  new Rectangle(0, 0, _mszRealTipWindow.Width, _mszRealTipWindow.Height);
 			DrawTipWindow(dcImage, rect);
 
-			IntPtr desktop						= JNSAN.GetDC(IntPtr.Zero);
-			IntPtr dcMemory 					= JNSAN.CreateCompatibleDC(desktop);
+			IntPtr desktop						= NativeMethods.GetDC(IntPtr.Zero);
+			IntPtr dcMemory 					= NativeMethods.CreateCompatibleDC(desktop);
 			IntPtr hBitmap						= p_Bmp.GetHbitmap(Color.FromArgb(0));
-			IntPtr hOldFont						= JNSAN.SelectObject(dcMemory, hBitmap);
+			IntPtr hOldFont						= NativeMethods.SelectObject(dcMemory, hBitmap);
 
-			JNSAN.POINT topLoc	= new JNSAN.POINT();
+			NativeMethods.POINT topLoc	= new NativeMethods.POINT();
 			topLoc.x		= ptLocation.X;
 			topLoc.y		= ptLocation.Y;
-			JNSAN.POINT botLoc	= new JNSAN.POINT();
+			NativeMethods.POINT botLoc	= new NativeMethods.POINT();
 			botLoc.x		= 0;
 			botLoc.y		= 0;
-			JNSAN.SIZE tipSize	= new JNSAN.SIZE();
+			NativeMethods.SIZE tipSize	= new NativeMethods.SIZE();
 			tipSize.cx		= _mszRealTipWindow.Width;
 			tipSize.cy		= _mszRealTipWindow.Height;
-			JNSAN.BLENDFUNCTION blend					= new JNSAN.BLENDFUNCTION();
+			NativeMethods.BLENDFUNCTION blend					= new NativeMethods.BLENDFUNCTION();
 			blend.BlendOp							= 0;
 			// Opacity is the constant alpha. The last field of 1 asks for per-pixel source alpha.
 			blend.SourceConstantAlpha							= (byte)m_iOpacity;
 			blend.BlendFlags							= 0;
 			blend.AlphaFormat							= 1;
-			JNSAN.UpdateLayeredWindow(Handle, desktop, ref topLoc, ref tipSize, dcMemory, ref botLoc, 0, ref blend, 0x2);
+			NativeMethods.UpdateLayeredWindow(Handle, desktop, ref topLoc, ref tipSize, dcMemory, ref botLoc, 0, ref blend, 0x2);
 
 			// The previously selected bitmap is restored before the memory DC and bitmap are
 			// freed. GDI requires this order.
-			JNSAN.SelectObject(dcMemory, hOldFont);
-			JNSAN.ReleaseDC(IntPtr.Zero, desktop);
-			JNSAN.DeleteObject(hBitmap);
-			JNSAN.DeleteDC(dcMemory);
+			NativeMethods.SelectObject(dcMemory, hOldFont);
+			NativeMethods.ReleaseDC(IntPtr.Zero, desktop);
+			NativeMethods.DeleteObject(hBitmap);
+			NativeMethods.DeleteDC(dcMemory);
 
 			dcImage.Dispose();
 			p_Bmp.Dispose();
@@ -681,11 +681,11 @@ namespace Janus.Windows.Schedule
 
 		protected void OnPaint(System.Windows.Forms.Message m)
 		{
-			JNSAN.PAINTSTRUCT ps			= new JNSAN.PAINTSTRUCT();
-			IntPtr dcPaint		= JNSAN.BeginPaint(m.HWnd, ref ps);
+			NativeMethods.PAINTSTRUCT ps			= new NativeMethods.PAINTSTRUCT();
+			IntPtr dcPaint		= NativeMethods.BeginPaint(m.HWnd, ref ps);
 			
-			JNSAN.WINDOWRECT wrect		= new JNSAN.WINDOWRECT();
-			JNSAN.GetWindowRect(m.HWnd, ref wrect);
+			NativeMethods.WINDOWRECT wrect		= new NativeMethods.WINDOWRECT();
+			NativeMethods.GetWindowRect(m.HWnd, ref wrect);
 
 			// Window-rect size is right minus left and bottom minus top, so the paint covers the
 			// whole window.
@@ -701,7 +701,7 @@ namespace Janus.Windows.Schedule
 			p_Bmp.Dispose();
 
 			dc.Dispose();
-			JNSAN.EndPaint(m.HWnd, ref ps);
+			NativeMethods.EndPaint(m.HWnd, ref ps);
 		}
 
 		private void AdjustTimer()

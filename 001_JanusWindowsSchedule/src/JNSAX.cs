@@ -38,9 +38,9 @@ namespace Janus.Windows.Schedule
 		
 			_displayMonth					= month.AddMonths(-3);
 
-			lp_hWndOld			= JNSAN.SetParent(Handle, IntPtr.Zero);
+			lp_hWndOld			= NativeMethods.SetParent(Handle, IntPtr.Zero);
 			// HWND_TOPMOST with no move, no size and show window.
-			JNSAN.SetWindowPos(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
+			NativeMethods.SetWindowPos(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
 			base.Location		= pt;		
 			Utilities.b(this, true);
 		}
@@ -49,7 +49,7 @@ namespace Janus.Windows.Schedule
 		{
 			Visible = false;
 			// The saved handle is restored, undoing what was set at drop time.
-			JNSAN.SetParent(Handle, lp_hWndOld);
+			NativeMethods.SetParent(Handle, lp_hWndOld);
 			_timer.Enabled			= false;
 			Utilities.b(this, false);
 			_isDropped					= false;

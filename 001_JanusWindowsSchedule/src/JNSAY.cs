@@ -64,9 +64,9 @@ namespace Janus.Windows.Schedule
 			this.a(users);
 			_mOwner	= (Janus.Windows.Schedule.IScheduleDropDownParent)owner;
 
-			lp_hWndActive		= JNSAN.azj(Handle, IntPtr.Zero);
+			lp_hWndActive		= NativeMethods.azj(Handle, IntPtr.Zero);
 
-			JNSAN.a(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
+			NativeMethods.a(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
 
 			int left = rect.Left;
 			int top  = rect.Top;
@@ -111,7 +111,7 @@ namespace Janus.Windows.Schedule
 		{
 			ww				= false;
 			Hide();
-			JNSAN.azj(Handle, lp_hWndActive);
+			NativeMethods.azj(Handle, lp_hWndActive);
 			Utilities.b(this, false);
 			lp_hWndActive = IntPtr.Zero;
 		}

@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
 	/// their paths for an unthemed system without layered windows.
 	/// </summary>
 	[SuppressUnmanagedCodeSecurity]
-	internal class JNSAN
+	internal class NativeMethods
 	{
 		/// <summary>A RECT passed by pointer: a class, so it goes by reference.</summary>
 		[StructLayout(LayoutKind.Sequential)]
