@@ -981,7 +981,7 @@ namespace Janus.Windows.Schedule
             if (this.setCheckOffice2003 && this.borderStyle != Janus.Windows.Schedule.BorderStyle.None)
             {
                 if(this.office2003 == null)
-                    this.office2003 = new JNSAU(null, null, this.HeadersFormatStyle.ForeColor);
+                    this.office2003 = new Office2003Colors(null, null, this.HeadersFormatStyle.ForeColor);
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
                     penBackQuilt = new Pen(this.office2003.n);
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.Schedule
 				graphics.FillRectangle(this.bBackground, e.ClipRectangle);
 				
 				if(this.setCheckOffice2003 && this.office2003 == null)
-					this.office2003 = new JNSAU(null, null, this.HeadersFormatStyle.ForeColor);
+					this.office2003 = new Office2003Colors(null, null, this.HeadersFormatStyle.ForeColor);
 
 				if (this.BackgroundImage != null)
 				{
@@ -4407,7 +4407,7 @@ namespace Janus.Windows.Schedule
 		private Brush bBackground;
 		private Brush bBackgroundColor;
 		private Pen pen;
-		private JNSAU office2003;
+		private Office2003Colors office2003;
 		private Font smallFont;
 		private System.Globalization.CalendarWeekRule weekRule = System.Globalization.CalendarWeekRule.FirstDay;
 		private bool weekNumbers = false;

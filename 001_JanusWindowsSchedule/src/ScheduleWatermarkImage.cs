@@ -421,7 +421,7 @@ namespace Janus.Windows.Schedule
 							if (schedule != null && schedule.ThemedAreas != ThemedArea.None ||
 								calendar != null && calendar.UseThemes) 
 							{
-								JNSAU  color = new JNSAU(null, null, SystemColors.ControlText);
+								Office2003Colors  color = new Office2003Colors(null, null, SystemColors.ControlText);
 								colorToUse = color.ats;
 								color.bbc();
 								color = null;

@@ -3,7 +3,6 @@ using System.Drawing;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing.Design;
-using JNU = Janus.Windows.Schedule.JNSAU;
 
 namespace Janus.Windows.Schedule
 {
@@ -338,7 +337,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void DrawControlBorder(Graphics g, JNU data)
+		internal void DrawControlBorder(Graphics g, Office2003Colors data)
 		{
 			Rectangle r = this.ClientRectangle;
 			if ((this._themedAreas & ThemedArea.ControlBorder) != 0 && data != null && this.ControlBorderStyle != BorderStyle.None)

@@ -7,7 +7,7 @@ using System.Drawing.Design;
 
 namespace Janus.Windows.Schedule
 {
-    internal class JNSAU
+    internal class Office2003Colors
     {
         internal Color ats;
         internal Color att;
@@ -36,7 +36,7 @@ namespace Janus.Windows.Schedule
         private Image leftImage;
         private Image rightImage;
 
-        public JNSAU(Image leftImage, Image rightImage, Color color)
+        public Office2003Colors(Image leftImage, Image rightImage, Color color)
         {
             this.rightImage = rightImage;
             this.leftImage = leftImage;
