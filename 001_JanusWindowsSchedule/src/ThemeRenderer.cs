@@ -6,7 +6,7 @@ using System.Security.Permissions;
 
 namespace Janus.Windows.Schedule
 {
-    internal class JNSAV
+    internal class ThemeRenderer
     {
         /// <summary>
         /// True only when themes are available and active and the theme base colour is one of the
@@ -66,7 +66,7 @@ namespace Janus.Windows.Schedule
             {
                 if (flag)
                 {
-                    return JNSAV.a();
+                    return ThemeRenderer.a();
                 }
                 if (!OSFeature.Feature.IsPresent(OSFeature.Themes))
                 {
@@ -258,7 +258,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return JNSAV.a(graphics, r, 1, state);
+            return ThemeRenderer.a(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -279,7 +279,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 6;
             }
-            return JNSAV.a(graphics, r, 1, state);
+            return ThemeRenderer.a(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -301,8 +301,8 @@ namespace Janus.Windows.Schedule
                 state = 1;
             }
             bool flag;
-            flag = JNSAV.a(graphics, r, 3, state);
-            return flag && JNSAV.a(graphics, r, 9, state);
+            flag = ThemeRenderer.a(graphics, r, 3, state);
+            return flag && ThemeRenderer.a(graphics, r, 9, state);
         }
 
         public static bool c(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -320,7 +320,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return JNSAV.a(graphics, r, 6, state);
+            return ThemeRenderer.a(graphics, r, 6, state);
         }
 
         public static bool d(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -338,7 +338,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return JNSAV.a(graphics, r, 7, state);
+            return ThemeRenderer.a(graphics, r, 7, state);
         }
 
         /// <summary>
@@ -359,7 +359,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 10;
             }
-            return JNSAV.a(graphics, r, 1, state);
+            return ThemeRenderer.a(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -380,7 +380,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 14;
             }
-            return JNSAV.a(graphics, r, 1, state);
+            return ThemeRenderer.a(graphics, r, 1, state);
         }
 
         public static bool c(Graphics graphics, Rectangle r, bool pushed, bool hot)
@@ -399,8 +399,8 @@ namespace Janus.Windows.Schedule
                 state = 1;
             }
             bool flag;
-            flag = JNSAV.a(graphics, r, 2, state);
-            return flag && JNSAV.a(graphics, r, 8, state);
+            flag = ThemeRenderer.a(graphics, r, 2, state);
+            return flag && ThemeRenderer.a(graphics, r, 8, state);
         }
 
         public static bool g(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -418,7 +418,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return JNSAV.a(graphics, r, 4, state);
+            return ThemeRenderer.a(graphics, r, 4, state);
         }
 
         public static bool h(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -436,7 +436,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return JNSAV.a(graphics, r, 5, state);
+            return ThemeRenderer.a(graphics, r, 5, state);
         }
     }
 }
