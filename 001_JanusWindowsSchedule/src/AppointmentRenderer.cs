@@ -126,7 +126,7 @@ namespace Janus.Windows.Schedule
 		internal bool showResourceBar = true;
 		internal bool showResourceTitle = true;
 		private int toolTipDelay = 0;
-		private JNSAW balloon = null;
+		private ToolTipWindow balloon = null;
 		private Point mouseDownPosition = Point.Empty;
 		internal bool mouseDown = false;
 		public bool Marked = false;
@@ -1630,7 +1630,7 @@ namespace Janus.Windows.Schedule
 				//-->UseTooltipBalloon:
 				if (this.balloon == null)
 				{
-					this.balloon = new JNSAW();
+					this.balloon = new ToolTipWindow();
 					String header = "";
 					if(this.Appointment.Prefix != ""){
 						header = this.Appointment.Prefix + " " + this.Appointment.Text;

@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
 	/// Tooltip window that fades in with a drop shadow. It also runs as a message filter, so clicks
 	/// anywhere in the application hide it.
 	/// </summary>
-	internal class JNSAW: NativeWindow, IMessageFilter
+	internal class ToolTipWindow: NativeWindow, IMessageFilter
 	{
 		private const short SW_HIDE			= 0;
 		private const short SW_SHOWNOACTIVATE	= 4;
@@ -46,7 +46,7 @@ namespace Janus.Windows.Schedule
 		internal void a(string text, Point screenLocation, Control mouseFilter) { this.Show(text, screenLocation, mouseFilter); }
 		internal void q() { this.Release(); }
 
-		internal JNSAW() : base()
+		internal ToolTipWindow() : base()
 		{
 			// Timers must exist before anything else here can start or stop them.
 			AdjustTimer();
