@@ -1031,7 +1031,7 @@ namespace Janus.Windows.Schedule
         {
             if (!(condition is ScheduleFilterCondition))
                 throw new ArgumentException();
-            AddCondition(JNSAI.a(logicalOperator), (ScheduleFilterCondition)condition);
+            AddCondition(StyleEnumMapper.a(logicalOperator), (ScheduleFilterCondition)condition);
         }
 
         IJanusFilterCondition IJanusFilterCondition.Clone()
@@ -1043,11 +1043,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return JNSAI.a(this.conditionOperator);
+                return StyleEnumMapper.a(this.conditionOperator);
             }
             set
             {
-                ConditionOperator = JNSAI.a(value);
+                ConditionOperator = StyleEnumMapper.a(value);
             }
         }
 
@@ -1107,11 +1107,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return JNSAI.a(this.logicalOperator);
+                return StyleEnumMapper.a(this.logicalOperator);
             }
             set
             {
-                LogicalOperator = JNSAI.a(value);
+                LogicalOperator = StyleEnumMapper.a(value);
             }
         }
 

@@ -558,11 +558,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return JNSAI.a(m_conditionOperator);
+                return StyleEnumMapper.a(m_conditionOperator);
             }
             set
             {
-                this.ConditionOperator = JNSAI.a(value);
+                this.ConditionOperator = StyleEnumMapper.a(value);
             }
         }
 

@@ -1761,11 +1761,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.backColorAlphaMode);
+				return StyleEnumMapper.a(this.backColorAlphaMode);
 			}
 			set
 			{
-				this.BackColorAlphaMode = JNSAI.a(value);
+				this.BackColorAlphaMode = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1773,13 +1773,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.BackgroundGradientMode);
+				return StyleEnumMapper.a(this.BackgroundGradientMode);
 			}
 			set
 			{
 				// This sets the field directly, so unlike the public setter it raises no change
 				// notification.
-				this.backgroundGradientMode = JNSAI.a(value);
+				this.backgroundGradientMode = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1787,11 +1787,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.fontBold);
+				return StyleEnumMapper.a(this.fontBold);
 			}
 			set
 			{
-				this.FontBold = JNSAI.a(value);
+				this.FontBold = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1799,11 +1799,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.fontItalic);
+				return StyleEnumMapper.a(this.fontItalic);
 			}
 			set
 			{
-				this.FontItalic = JNSAI.a(value);
+				this.FontItalic = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1811,11 +1811,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.fontUnderline);
+				return StyleEnumMapper.a(this.fontUnderline);
 			}
 			set
 			{
-				this.FontUnderline = JNSAI.a(value);
+				this.FontUnderline = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1823,11 +1823,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.fontStrikeout);
+				return StyleEnumMapper.a(this.fontStrikeout);
 			}
 			set
 			{
-				this.FontStrikeout = JNSAI.a(value);
+				this.FontStrikeout = StyleEnumMapper.a(value);
 			}
 		}
 
@@ -1847,11 +1847,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return JNSAI.a(this.foreColorAlphaMode);
+				return StyleEnumMapper.a(this.foreColorAlphaMode);
 			}
 			set
 			{
-				this.ForeColorAlphaMode = JNSAI.a(value);
+				this.ForeColorAlphaMode = StyleEnumMapper.a(value);
 			}
 		}
 

@@ -8,9 +8,9 @@ namespace Janus.Windows.Schedule
 	/// IJanus* interfaces use; a value goes to the member of the same name, and one that has no
 	/// such member (AlphaMode.Inherit) to the empty value.
 	/// </summary>
-	internal class JNSAI
+	internal class StyleEnumMapper
 	{
-		private JNSAI()
+		private StyleEnumMapper()
 		{
 		}
 
