@@ -31,7 +31,7 @@ namespace Janus.Windows.Schedule
 		internal bool _isDropped;
 		internal Color _lineColor;
 
-		private JNSAM _window;
+		private DropDownForm _window;
 		internal ScheduleFormatStyle _windowStyle;
 		private object _selectedValue ;
 		internal DateTime _displayMonth ;
@@ -236,8 +236,8 @@ namespace Janus.Windows.Schedule
 			// The first row shows three months before the given one, so that month lands in row 3.
 			_displayMonth = month.AddMonths (-3) ;
 		
-			_window = new JNSAM();
-			_window._CloseDropDown = new JNSU (UnDrop) ;
+			_window = new DropDownForm();
+			_window._CloseDropDown = new CloseDropDownHandler (UnDrop) ;
 		
 			_window.Controls.Add(this);
 			Dock =DockStyle.Fill  ;

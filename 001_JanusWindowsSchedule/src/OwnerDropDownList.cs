@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
   internal class OwnerDropDownList : ScrollableBase
   {
     private IScheduleDropDownParent dropOwner;
-    private JNSAM dropForm;
+    private DropDownForm dropForm;
     internal bool isDropped;
     internal Schedule schedule;
     private bool hiding;
@@ -209,8 +209,8 @@ namespace Janus.Windows.Schedule
     {
       Cursor = Cursors.Arrow;
       Visible = false;
-      this.dropForm = new JNSAM();
-      this.dropForm._CloseDropDown = new JNSU(this.UnDrop);
+      this.dropForm = new DropDownForm();
+      this.dropForm._CloseDropDown = new CloseDropDownHandler(this.UnDrop);
       this.dropOwner = owner;
       this.dropForm.Controls.Add((Control) this);
       Location = new Point(0, 0);

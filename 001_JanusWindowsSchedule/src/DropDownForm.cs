@@ -5,17 +5,17 @@ using System.Windows.Forms;
 namespace Janus.Windows.Schedule
 {
 	/// <summary>Closes a drop-down; true when it is closed without a choice.</summary>
-	internal delegate void JNSU(bool cancel);
+	internal delegate void CloseDropDownHandler(bool cancel);
 
 	/// <summary>
 	/// The borderless window a drop-down list or month calendar opens in: no caption, not in the
 	/// task bar, placed by the caller; losing activation closes the drop-down as cancelled.
 	/// </summary>
-	internal class JNSAM : Form
+	internal class DropDownForm : Form
 	{
-		internal JNSU _CloseDropDown;
+		internal CloseDropDownHandler _CloseDropDown;
 
-		internal JNSAM()
+		internal DropDownForm()
 		{
 			this.ClientSize = new Size(8, 8);
 			this.ControlBox = false;
