@@ -19,7 +19,7 @@ namespace Janus.Windows.Schedule
         internal DayColumnCollection headerPainter = new DayColumnCollection();
         private Timer timer;
         internal int rowHeight;
-        private JNSAF prevAppDrawer = null;
+        private HiddenAppointmentsButton prevAppDrawer = null;
 
         private DateCollection days = null;
         private int leftDayPanel;
@@ -511,7 +511,7 @@ namespace Janus.Windows.Schedule
                 // on every paint. This needs at least one day in Days.
                 if (this.prevAppDrawer == null)
                 {
-                    this.prevAppDrawer = new JNSAF(this.schedule, this.Days[0], -1, HiddenAppointmentMode.Manual);
+                    this.prevAppDrawer = new HiddenAppointmentsButton(this.schedule, this.Days[0], -1, HiddenAppointmentMode.Manual);
                     this.Controls.Add(this.prevAppDrawer);
                 }
                 // Example: a client area 400 wide and 60 high puts the 20 by 8 marker at (376,

@@ -628,18 +628,18 @@ namespace Janus.Windows.Schedule
 			if (this.buttonIndex >= this.buttons.Count)
 				create = true;
 			
-			JNSAF newbtn = null;
+			HiddenAppointmentsButton newbtn = null;
 			
 			// Create or reset the switch button.
 			if (create)
 			{
-				newbtn = new JNSAF(this, date, val, mode);
+				newbtn = new HiddenAppointmentsButton(this, date, val, mode);
 				buttons.Add(newbtn);
 				this.Controls.Add(newbtn);
 			}
 			else
 			{
-				newbtn = (JNSAF)buttons[buttonIndex];
+				newbtn = (HiddenAppointmentsButton)buttons[buttonIndex];
 				if (newbtn !=  null)
 				{
 					newbtn.date = date;

@@ -322,7 +322,7 @@ namespace Janus.Windows.Schedule
 			// The popup is created and sized once. Later calls only change its date.
 			if (hiddenAppointmentsWindow == null)
 			{
-				hiddenAppointmentsWindow = new JNSAF(this, date, -1, HiddenAppointmentMode.Manual);
+				hiddenAppointmentsWindow = new HiddenAppointmentsButton(this, date, -1, HiddenAppointmentMode.Manual);
 				Point p = Cursor.Position;
 				Graphics g = base.CreateGraphics();
 				p = PointToClient(p);

@@ -141,7 +141,7 @@ namespace Janus.Windows.Schedule
 		private bool focusNotified;
 		private bool dialogKeysMode;
 		private bool keepEditor;
-		private JNSAF hiddenAppointmentsWindow;
+		private HiddenAppointmentsButton hiddenAppointmentsWindow;
 		private DayHeaderCollection dayCaptions = new DayHeaderCollection();
 		internal Calendar calendar;
 		private bool headerWasClicked;

@@ -6,7 +6,7 @@ using System.Resources;
 
 namespace Janus.Windows.Schedule
 {
-    internal class JNSAF : Control
+    internal class HiddenAppointmentsButton : Control
     {
         internal HiddenAppointmentMode mode;
         internal DateTime date;
@@ -31,7 +31,7 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Init method for drawing previous or next appointments arrows.
         /// </summary>
-        internal JNSAF(Schedule schedule, DateTime date, int direction, HiddenAppointmentMode mode)
+        internal HiddenAppointmentsButton(Schedule schedule, DateTime date, int direction, HiddenAppointmentMode mode)
         {
             this.schedule = schedule;
             this.date = date;
