@@ -50,7 +50,7 @@ namespace Janus.Windows.Schedule
 	{
 		private readonly Schedule schedule;
 		internal ScheduleRowScroll(Schedule schedule) { this.schedule = schedule; }
-		internal int Value { get { JNSAT bar = this.schedule.verticalScroll; return bar != null ? bar.Value : this.schedule.firstVisibleRow; } }
+		internal int Value { get { ScheduleScrollBar bar = this.schedule.verticalScroll; return bar != null ? bar.Value : this.schedule.firstVisibleRow; } }
 		internal int GetTopRow() { return this.Value; }
 		internal int c() { return this.Value; }
 		/// The first visible time of the day view.

@@ -99,8 +99,8 @@ namespace Janus.Windows.Schedule
 	/// Value of a scroll bar as the Schedule sees it.
 	internal class ScheduleScrollInfo
 	{
-		private readonly JNSAT bar;
-		internal ScheduleScrollInfo(JNSAT bar) { this.bar = bar; }
+		private readonly ScheduleScrollBar bar;
+		internal ScheduleScrollInfo(ScheduleScrollBar bar) { this.bar = bar; }
 		internal int GetValue() { return this.bar != null ? this.bar.Value : 0; }
 		internal void SetValue(int value)
 		{

@@ -14,7 +14,7 @@ namespace Janus.Windows.Schedule
 		/// Scrolls the vertical bar by the wheel notches (one small change per notch, up for a positive delta).
 		internal void a(int delta)
 		{
-			JNSAT bar = this.verticalScroll;
+			ScheduleScrollBar bar = this.verticalScroll;
 			if (bar == null || !bar.Visible || delta == 0) return;
 			int step = 1;
 			int value = bar.Value - delta * step;

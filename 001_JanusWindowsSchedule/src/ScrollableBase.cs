@@ -15,7 +15,7 @@ namespace Janus.Windows.Schedule
 	public partial class ScrollableBase : Control
 	{					
 		
-		private JNSAT _horizontalScroll;
+		private ScheduleScrollBar _horizontalScroll;
 
 		internal System.Windows.Forms.Panel _bottomPanel;
 
@@ -29,7 +29,7 @@ namespace Janus.Windows.Schedule
 		
 		private bool _inFillLeftPanel = false;
 
-		private JNSAT _verticalScroll;
+		private ScheduleScrollBar _verticalScroll;
 
 		private Rectangle _rect;
 
@@ -88,10 +88,10 @@ namespace Janus.Windows.Schedule
 		{			
 			this._scrollBarStyle = new ScrollBarStyle(this);
 
-			this._verticalScroll = new JNSAT(ScrollBarType.Vertical);
+			this._verticalScroll = new ScheduleScrollBar(ScrollBarType.Vertical);
 			this._verticalScroll.ScrollBarStyle = _scrollBarStyle;
 
-			this._horizontalScroll = new JNSAT(ScrollBarType.Horizontal);
+			this._horizontalScroll = new ScheduleScrollBar(ScrollBarType.Horizontal);
 			this._horizontalScroll.ScrollBarStyle = _scrollBarStyle;
 
 			this._bottomPanel = new Panel();		
@@ -542,7 +542,7 @@ namespace Janus.Windows.Schedule
 			catch{}
 		}		
 
-		internal JNSAT horizontalScroll
+		internal ScheduleScrollBar horizontalScroll
 		{
 			get
 			{
@@ -568,7 +568,7 @@ namespace Janus.Windows.Schedule
 			catch{}
 		}
 
-		internal JNSAT verticalScroll
+		internal ScheduleScrollBar verticalScroll
 		{
 			get
 			{

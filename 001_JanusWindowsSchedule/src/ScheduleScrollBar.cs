@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
 	/// the given direction. Scrolling is raised before a user scroll and can cancel it; Scroll and
 	/// ValueChanged are handed on from the bar.
 	/// </summary>
-	internal class JNSAT : Control
+	internal class ScheduleScrollBar : Control
 	{
 		private ScrollBar bar;
 		private ScrollBarStyle scrollBarStyle;
@@ -20,7 +20,7 @@ namespace Janus.Windows.Schedule
 		internal event CancelEventHandler Scrolling;
 		internal event EventHandler ValueChanged;
 
-		internal JNSAT(ScrollBarType type)
+		internal ScheduleScrollBar(ScrollBarType type)
 		{
 			if (type == ScrollBarType.Vertical)
 			{
