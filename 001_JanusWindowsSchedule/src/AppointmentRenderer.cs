@@ -1934,7 +1934,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		// determines the sizes and locations of appointment rectangle's objects
-		internal void SetPanelBounds(Graphics graph, JNSAC aPanel)
+		internal void SetPanelBounds(Graphics graph, AppointmentTextEditor aPanel)
 		{
 			if (this.view == ScheduleView.Day)
 			{

@@ -96,7 +96,7 @@ namespace Janus.Windows.Schedule
 		private ImageMatrix imgMatrix;
 		private UIEffects uiEffects;
 		private Form textEditor;
-		private JNSAC ownerTextEditor;
+		private AppointmentTextEditor ownerTextEditor;
 		private ScheduleOwnerBinding ownerBinding;
 		private IDisposable monthAreaForTooltip;
 		private PendingRecurringDeletion deletingRecAppointment;

@@ -536,7 +536,7 @@ namespace Janus.Windows.Schedule
 				{
 					text = item.Appointment.Text;
 				}
-				a(new JNSAC(this, item.Appointment, useDefaultMenu));
+				a(new AppointmentTextEditor(this, item.Appointment, useDefaultMenu));
 				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
 					headerControl.Controls.Add(appointmentEditor);
@@ -587,7 +587,7 @@ namespace Janus.Windows.Schedule
 				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
 				if (!validatingAppointmentTextEventArgs.Cancel)
 				{
-					a((JNSAC)null);
+					a((AppointmentTextEditor)null);
 				}
 				else
 				{
@@ -598,7 +598,7 @@ namespace Janus.Windows.Schedule
 			return true;
 		}
 
-		internal JNSAC y()
+		internal AppointmentTextEditor y()
 		{
 			return appointmentEditor;
 		}
@@ -607,7 +607,7 @@ namespace Janus.Windows.Schedule
 		/// A null editor is ignored unless abr is set. Before the old editor is disposed, its text
 		/// is written to its appointment.
 		/// </summary>
-		internal void a(JNSAC editor)
+		internal void a(AppointmentTextEditor editor)
 		{
 			if (appointmentEditor != editor)
 			{

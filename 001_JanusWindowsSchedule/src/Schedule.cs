@@ -319,7 +319,7 @@ namespace Janus.Windows.Schedule
 		internal ScheduleAppointment draggedAppointment;
 		private bool dragCopy;
 		private bool dragCanceled;
-		private JNSAC appointmentEditor;
+		private AppointmentTextEditor appointmentEditor;
 		internal ScheduleAppointment editedAppointment;
 		private DateRange dragRange;
 		private TimeSpan dragOffset;

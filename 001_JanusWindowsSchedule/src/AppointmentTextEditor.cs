@@ -8,14 +8,14 @@ namespace Janus.Windows.Schedule
 	/// Borderless multiline text box that fills this control and is used to edit an appointment's
 	/// text in place.
 	/// </summary>
-	internal class JNSAC : Control
+	internal class AppointmentTextEditor : Control
 	{
 		private System.ComponentModel.Container components = null;	
 		public TextBox solteza_vTextbox = null;
 		public Schedule solteza_schedule=null;
 		public ScheduleAppointment solteza_Appointment=null;
 		
-		internal JNSAC(Schedule schedule,ScheduleAppointment app,bool useDefaultMenu)
+		internal AppointmentTextEditor(Schedule schedule,ScheduleAppointment app,bool useDefaultMenu)
 		{
 			InitializeComponents();   
 			solteza_schedule=schedule;
