@@ -75,7 +75,7 @@ namespace Janus.Windows.Schedule
 		private static object licenseContextKey = new object();
 		internal bool appointmentsLayoutDirty;
 		internal DayColumnCollection dayColumns = new DayColumnCollection();
-		internal JNSAE headerControl;
+		internal ScheduleHeaderControl headerControl;
 		private JNSZ dayEntries = new JNSZ();
 		// More state the parts read under descriptive names, declared once here.
 		internal ScheduleAppointment reminderAppointment;

@@ -7,7 +7,7 @@ using System.Drawing.Drawing2D;
 
 namespace Janus.Windows.Schedule
 {
-    internal partial class JNSAE : Control
+    internal partial class ScheduleHeaderControl : Control
     {
         #region Private Fields
         private Schedule schedule = null;
@@ -51,7 +51,7 @@ namespace Janus.Windows.Schedule
         /// Builds the header strip for the given dates. The dates collection must not be null,
         /// because its count is read at once to seed the number of day columns.
         /// </summary>
-        internal JNSAE(Schedule schedule, DateCollection dates, int rowHeight, int leftDayPanel, ScheduleDayOfWeek workWeek, ScheduleDayOfWeek startDay)
+        internal ScheduleHeaderControl(Schedule schedule, DateCollection dates, int rowHeight, int leftDayPanel, ScheduleDayOfWeek workWeek, ScheduleDayOfWeek startDay)
         {
             //
             // Init

@@ -5,11 +5,11 @@ using System.Globalization;
 namespace Janus.Windows.Schedule
 {
 	/// <summary>
-	/// The members of the day-header strip (JNSAE) that the Schedule and its own painting call but
+	/// The members of the day-header strip (ScheduleHeaderControl) that the Schedule and its own painting call but
 	/// no part holds, written from those calls: the day areas of the strip, their width, the
 	/// shown dates and the layout of the headers.
 	/// </summary>
-	internal partial class JNSAE
+	internal partial class ScheduleHeaderControl
 	{
 		// Set when the Schedule places the strip itself.
 		internal bool _useCustomPosition;
