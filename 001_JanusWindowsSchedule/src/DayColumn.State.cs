@@ -58,7 +58,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public Rectangle solteza_vBounds = Rectangle.Empty;
 		private bool solteza_Enabled = true;
-		private JNSAK solteza_item = new JNSAK();
+		private HeaderItemCollection solteza_item = new HeaderItemCollection();
 
 		public ScheduleHourRangeCollection _Times	{
 			get		{	return solteza_times;	}
@@ -125,7 +125,7 @@ namespace Janus.Windows.Schedule
 			set		{	solteza_Enabled = value;	}
 	}
 
-		public JNSAK _item	{
+		public HeaderItemCollection _item	{
 			get		{	return solteza_item;	}
 	}
 	}

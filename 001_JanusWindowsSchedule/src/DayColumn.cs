@@ -53,7 +53,7 @@ namespace Janus.Windows.Schedule
 		internal void SetInRange(bool inRange) { this.solteza_Enabled = inRange; }
 
 		/// <summary>The time rows of the column.</summary>
-		internal JNSAK Appointment { get { return this.solteza_item; } }
+		internal HeaderItemCollection Appointment { get { return this.solteza_item; } }
 
 		/// <summary>The hour cells of the column.</summary>
 		internal DayHeaderCollection GetRows() { return this.rows; }

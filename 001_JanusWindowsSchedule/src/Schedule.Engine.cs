@@ -342,7 +342,7 @@ namespace Janus.Windows.Schedule
 		private ScheduleAppointmentOwner FindOwnerAt(int x, int y) { return this.GetPositionOwner(x, y); }
 		private bool IsOverHeader(Point p) { return p.Y < this.headerHeight; }
 		private object GetHeaderAt(int x, int y) { return this.headerControl != null ? this.headerControl.GetHeaderAt(new Point(x, y)) : null; }
-		private JNSAJ GetHeaderFromPoint(int x, int y) { return null; }
+		private HeaderItem GetHeaderFromPoint(int x, int y) { return null; }
 		private void OnCaptionAreaClicked() { }
 		#endregion
 
@@ -477,8 +477,8 @@ namespace Janus.Windows.Schedule
 		/// The edited text was written back to the appointment.
 		private void y(ScheduleAppointment appointment) { if (appointment != null) this.FireAppointmentChanged(appointment, AppointmentChange.Text); }
 		/// The header under the mouse (pop-up header appearance).
-		private JNSAJ hotHeader;
-		private void a(JNSAJ header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
+		private HeaderItem hotHeader;
+		private void a(HeaderItem header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
 		#endregion
 
 		#region data binding helpers (Schedule.DataBinding, Schedule.DataFields)

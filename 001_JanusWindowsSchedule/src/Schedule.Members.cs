@@ -770,7 +770,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>Draws a day or owner header: its background, border and centred caption.</summary>
-		internal void DrawAppHeader(Graphics graphics, JNSAJ header, bool parentActive, string text, bool drawBorder, Rectangle bounds, bool dayView)
+		internal void DrawAppHeader(Graphics graphics, HeaderItem header, bool parentActive, string text, bool drawBorder, Rectangle bounds, bool dayView)
 		{
 			ScheduleFormatStyle style = header != null && header.Selected ? this.HeadersFormatStyle.Intersect(this.SelectedFormatStyle) : this.HeadersFormatStyle;
 			Brush back = style.GetBackgroundBrush(bounds);

@@ -441,7 +441,7 @@ namespace Janus.Windows.Schedule
 						}
 						if (empty.Contains(location.X, item.rz.Top))
 						{
-							foreach (JNSAJ item2 in item.Appointment)
+							foreach (HeaderItem item2 in item.Appointment)
 							{
 								empty = item2.Bounds;
 								empty.Width += empty.Left;
@@ -1145,7 +1145,7 @@ namespace Janus.Windows.Schedule
 				a((Cursor)null);
 				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
 				{
-					JNSAJ header = this.GetHeaderFromPoint(point.X, point.Y);
+					HeaderItem header = this.GetHeaderFromPoint(point.X, point.Y);
 					a(header);
 				}
 				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !selectingRange)
@@ -1225,7 +1225,7 @@ namespace Janus.Windows.Schedule
 				d(DateTime.MinValue);
 				a((Cursor)null);
 			}
-			a((JNSAJ)null);
+			a((HeaderItem)null);
 		}
 
 		/// <summary>

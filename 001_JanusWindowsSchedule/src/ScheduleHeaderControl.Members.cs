@@ -53,7 +53,7 @@ namespace Janus.Windows.Schedule
 			this.HasLayoutUpdated = true;
 		}
 
-		internal JNSAJ GetHeaderAt(Point point)
+		internal HeaderItem GetHeaderAt(Point point)
 		{
 			return this.GetHeaderFromPoint(point);
 		}
@@ -62,7 +62,7 @@ namespace Janus.Windows.Schedule
 		internal void LayoutHeaders(Graphics graphics)
 		{
 			this.headerPainter._Clear();
-			this.headers = new JNSAK();
+			this.headers = new HeaderItemCollection();
 			int width = this.DayWidth;
 			int count = this.Days == null ? 0 : Math.Min(this.Days.Count, Math.Max(1, this.dayColumns));
 			for (int i = 0; i < count; i++)
@@ -71,7 +71,7 @@ namespace Janus.Windows.Schedule
 				Rectangle bounds = new Rectangle(this.leftDayPanel + i * width, 0, width, this.ClientRectangle.Height);
 				string text = date.ToString("ddd d", CultureInfo.CurrentCulture);
 				this.headerPainter.Add(new DayColumn(date, bounds, text));
-				JNSAJ header = new JNSAJ();
+				HeaderItem header = new HeaderItem();
 				header.Bounds = new Rectangle(bounds.Left, bounds.Top, bounds.Width, Math.Min(bounds.Height, this.rowHeight));
 				header.Date = date;
 				header.Text = text;

@@ -27,8 +27,8 @@ namespace Janus.Windows.Schedule
         private ScheduleDayOfWeek startDay;
         private ScrollBarStyle scrollBarStyle1;
 
-        internal JNSAK headers;
-        internal JNSAK headerOwners;
+        internal HeaderItemCollection headers;
+        internal HeaderItemCollection headerOwners;
 
         internal bool hasOwnersColumn = false;
         private bool autoSize = true;
@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
         private bool hotHeaderNavigators1 = false;
         private bool hotHeaderNavigators2 = false;
         internal bool hasHiddenAppointments = false;
-        private JNSAJ highlightedHeader = null;
+        private HeaderItem highlightedHeader = null;
         private bool hideScrollbars = false;
         private Point mouseLocation = Point.Empty;
 
@@ -129,7 +129,7 @@ namespace Janus.Windows.Schedule
             if ((!this.schedule.HasVisualThemes(ThemedArea.Headers) && this.schedule.HeaderAppearance == Appearance.Normal) || 
                 this.schedule.HeaderAppearance == Appearance.PopUp || this.schedule.HeaderAppearance == Appearance.FlatBorderless)
             {
-                JNSAJ header = this.GetHeaderFromPoint(clickPoint);
+                HeaderItem header = this.GetHeaderFromPoint(clickPoint);
                 this.SetSelectedHeader(header);
             }
 
@@ -218,7 +218,7 @@ namespace Janus.Windows.Schedule
             else
                 pen = new Pen(ControlPaint.DarkDark(this.schedule.GetVisualColor(allDayHighlight)));
 
-            foreach (JNSAJ header in this.headers)
+            foreach (HeaderItem header in this.headers)
             {
                 this.DrawHeader(g, header, false, header.Text, true);
 
@@ -262,7 +262,7 @@ namespace Janus.Windows.Schedule
                 // with no room kept for the arrows.
                 timeNavigatorRight = this.schedule.TimeNavigatorAppointmentsWidth - 5 - this.ClientRectangle.Left;
 
-                foreach (JNSAJ header1 in this.headerOwners)
+                foreach (HeaderItem header1 in this.headerOwners)
                 {
                     this.DrawHeader(g, header1, false, header1.Text, false);
 
@@ -345,7 +345,7 @@ namespace Janus.Windows.Schedule
 
             int maxHeaderWidth = 0;
             int headerWidth;
-            foreach (JNSAJ header in this.headers)
+            foreach (HeaderItem header in this.headers)
             {
                 DateTime date = header.Date;
                 date = date.Date;
@@ -627,7 +627,7 @@ namespace Janus.Windows.Schedule
         /// Clears and repaints the previous selection before selecting and repainting the new
         /// header. Passing null only clears it, and the same header again does nothing.
         /// </summary>
-        public void SetSelectedHeader(JNSAJ header)
+        public void SetSelectedHeader(HeaderItem header)
         {
             if (header != this.highlightedHeader)
             {
@@ -651,7 +651,7 @@ namespace Janus.Windows.Schedule
         /// With a null Graphics, a Graphics is created for the control and disposed before
         /// returning.
         /// </summary>
-        internal void DrawHeader(Graphics e, JNSAJ active, bool parentActive, 
+        internal void DrawHeader(Graphics e, HeaderItem active, bool parentActive, 
             string headerText, bool dayView)
         {
             bool isDisposable = false;
@@ -700,11 +700,11 @@ namespace Janus.Windows.Schedule
         #endregion
 
         #region Non Public Methods
-        internal JNSAJ GetHeaderFromPoint(Point point)
+        internal HeaderItem GetHeaderFromPoint(Point point)
         {
             if (this.headers != null)
             {
-                foreach (JNSAJ header in this.headers)
+                foreach (HeaderItem header in this.headers)
                 {
                     if (header.Bounds.Contains(point))
                         return header;
@@ -764,7 +764,7 @@ namespace Janus.Windows.Schedule
             }
             else if (this.schedule.HeaderAppearance == Appearance.PopUp)
             {
-                JNSAJ header = this.GetHeaderFromPoint(clickPoint);
+                HeaderItem header = this.GetHeaderFromPoint(clickPoint);
                 this.SetSelectedHeader(header);
             }
             base.OnMouseMove(e);

@@ -4,8 +4,8 @@ using System.Drawing;
 
 namespace Janus.Windows.Schedule
 {
-	/// <summary>A list of headers or time rows (JNSAJ), with the date they belong to.</summary>
-	internal class JNSAK : CollectionBase
+	/// <summary>A list of headers or time rows (HeaderItem), with the date they belong to.</summary>
+	internal class HeaderItemCollection : CollectionBase
 	{
 		private DateTime date;
 
@@ -15,19 +15,19 @@ namespace Janus.Windows.Schedule
 			set { this.date = value; }
 		}
 
-		internal void Add(JNSAJ row)
+		internal void Add(HeaderItem row)
 		{
 			this.List.Add(row);
 		}
 
-		internal JNSAJ this[int index]
+		internal HeaderItem this[int index]
 		{
-			get { return (JNSAJ)this.List[index]; }
+			get { return (HeaderItem)this.List[index]; }
 		}
 	}
 
 	/// <summary>A header or time row: its bounds, caption, date and time, and its selected and active (hot) states.</summary>
-	internal class JNSAJ
+	internal class HeaderItem
 	{
 		internal Rectangle Bounds;
 		internal string Text = string.Empty;
