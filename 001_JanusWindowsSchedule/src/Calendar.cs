@@ -187,9 +187,9 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>
 		/// UnmanagedCode permission is asserted to build the popup selector. If that is refused, a
-		/// plain JNSX is used instead.
+		/// plain MonthPicker is used instead.
 		/// </summary>
-		private JNSX CreateActiveControl()
+		private MonthPicker CreateActiveControl()
 		{
 			SecurityPermission permission = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
 			permission.Assert();
@@ -199,7 +199,7 @@ namespace Janus.Windows.Schedule
 			}
 			catch (SecurityException)
 			{
-				return new JNSX();
+				return new MonthPicker();
 			}
 			finally
 			{
@@ -207,9 +207,9 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private JNSX CreateMonthSelector()
+		private MonthPicker CreateMonthSelector()
 		{
-			return new JNSAX();
+			return new MonthPickerPopup();
 		}
 
 		/// <summary>
@@ -4387,7 +4387,7 @@ namespace Janus.Windows.Schedule
 		private System.ComponentModel.IContainer lifetimeContainer;
 		private DateRange dateRange;
 		private System.Windows.Forms.Timer subMonthTimer;
-		private JNSX monthSelector;
+		private MonthPicker monthSelector;
 		private CalendarMonth[,] months;
 		private ScheduleLicenseProvider.ScheduleLicense m_License;
 		private Cursor cursorUsed;

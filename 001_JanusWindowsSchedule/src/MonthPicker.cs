@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
 	/// Drop-down month picker: seven rows of months, scrolled by dragging the mouse above or below
 	/// the list.
 	/// </summary>
-	internal class JNSX : Control
+	internal class MonthPicker : Control
 	{
 		protected Timer _timer ;
 		internal Calendar _calendar ;
@@ -39,7 +39,7 @@ namespace Janus.Windows.Schedule
 		// Told the chosen month when the list closes.
 		internal Calendar.CalendarSelObject _selectionCallback;
 	
-		internal JNSX()
+		internal MonthPicker()
 		{
 			this.InitializeComponents(); 
 			// The control paints its whole area itself and double-buffers it, so the background is

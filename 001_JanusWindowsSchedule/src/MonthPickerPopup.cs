@@ -8,11 +8,11 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// Drop-down month picker shown as a topmost popup.
 	/// </summary>
-	internal class JNSAX : JNSX
+	internal class MonthPickerPopup : MonthPicker
 	{
 		private IntPtr lp_hWndOld	= IntPtr.Zero;
 
-		internal JNSAX() : base()
+		internal MonthPickerPopup() : base()
 		{}
 
 		protected override CreateParams CreateParams
