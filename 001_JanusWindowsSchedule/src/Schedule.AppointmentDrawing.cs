@@ -322,7 +322,7 @@ namespace Janus.Windows.Schedule
 		internal void DrawAllDayEventSwitches() 
 		{ 
 			dayEntries._Clear();
-			JNSY eachOwner;
+			DayAppointments eachOwner;
 			// Group mode makes one switch per owner per date. With no dates in zf, the single date
 			// ze is used.
 			if (this.IsGroupByMode())
@@ -333,13 +333,13 @@ namespace Janus.Windows.Schedule
 					{
 						foreach (DateTime dt in this.dates)
 						{
-							eachOwner = new JNSY(appointments, dt, false, owner);
+							eachOwner = new DayAppointments(appointments, dt, false, owner);
 							dayEntries._Add(eachOwner);							
 						}
 					}
 					else
 					{
-						eachOwner = new JNSY(appointments, currentDate, false, owner);
+						eachOwner = new DayAppointments(appointments, currentDate, false, owner);
 						dayEntries._Add(eachOwner);	
 					}
 				}
@@ -350,13 +350,13 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (DateTime dt in this.dates)
 					{
-						eachOwner = new JNSY(appointments, dt, false, selectedOwner);
+						eachOwner = new DayAppointments(appointments, dt, false, selectedOwner);
 						dayEntries._Add(eachOwner);
 					}
 				}
 				else
 				{
-					eachOwner = new JNSY(appointments, currentDate, false, selectedOwner);
+					eachOwner = new DayAppointments(appointments, currentDate, false, selectedOwner);
 					dayEntries._Add(eachOwner);	
 					return;
 				}
@@ -365,13 +365,13 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (DateTime dt in this.dates)
 				{
-					JNSY allDaySwitch = new JNSY(appointments, dt, false);
+					DayAppointments allDaySwitch = new DayAppointments(appointments, dt, false);
 					dayEntries._Add(allDaySwitch);
 				}
 			}
 			else
 			{
-				JNSY allDaySwitch = new JNSY(appointments, currentDate, false);
+				DayAppointments allDaySwitch = new DayAppointments(appointments, currentDate, false);
 				dayEntries._Add(allDaySwitch);
 			}
 		}

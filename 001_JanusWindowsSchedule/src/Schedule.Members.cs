@@ -586,7 +586,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>The Schedule's index of appointments by day.</summary>
-		internal JNSZ AppointmentEntries
+		internal DayAppointmentsCollection AppointmentEntries
 		{
 			get { return this.dayEntries; }
 		}

@@ -923,7 +923,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (JNSY group in dayEntries)
+				foreach (DayAppointments group in dayEntries)
 				{
 					JNSR sc = new JNSR();
 					group._Apps.Sort(sc);

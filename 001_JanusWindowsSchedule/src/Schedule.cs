@@ -76,7 +76,7 @@ namespace Janus.Windows.Schedule
 		internal bool appointmentsLayoutDirty;
 		internal DayColumnCollection dayColumns = new DayColumnCollection();
 		internal ScheduleHeaderControl headerControl;
-		private JNSZ dayEntries = new JNSZ();
+		private DayAppointmentsCollection dayEntries = new DayAppointmentsCollection();
 		// More state the parts read under descriptive names, declared once here.
 		internal ScheduleAppointment reminderAppointment;
 		private DayColumnCollection dateItems = new DayColumnCollection();

@@ -2085,7 +2085,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 
-				JNSY sdp = schedule.AppointmentEntries[day.GetDate()];
+				DayAppointments sdp = schedule.AppointmentEntries[day.GetDate()];
 				if(sdp != null)
 					appsList = sdp._Apps;
 				else

@@ -6,11 +6,11 @@ namespace Janus.Windows.Schedule
 	/// <summary>
 	/// Unordered list of day entries searched linearly by exact date and optional owner.
 	/// </summary>
-	internal class JNSZ : ICollection
+	internal class DayAppointmentsCollection : ICollection
 	{
 		private ArrayList __days ;
 
-		internal JNSZ()
+		internal DayAppointmentsCollection()
 		{	this.__days = new ArrayList() ;}
 
 	
@@ -18,14 +18,14 @@ namespace Janus.Windows.Schedule
 
 		public void _Clear() { __days.Clear() ; }
 
-		public void _Add(JNSY p) { __days.Add(p) ; }
+		public void _Add(DayAppointments p) { __days.Add(p) ; }
 
-		public void _Remove(JNSY p) { __days.Remove(p) ; }
+		public void _Remove(DayAppointments p) { __days.Remove(p) ; }
 
-		public JNSY this[DateTime dt]
+		public DayAppointments this[DateTime dt]
 		{
 			get { 
-				foreach (JNSY tl in __days)
+				foreach (DayAppointments tl in __days)
 				{
 					// Exact DateTime match, so the time part must be the same as in the stored
 					// entry.
@@ -35,11 +35,11 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		public JNSY this[DateTime dt, ScheduleAppointmentOwner owner]
+		public DayAppointments this[DateTime dt, ScheduleAppointmentOwner owner]
 		{
 			get { 
 			
-				foreach (JNSY tl in __days){	
+				foreach (DayAppointments tl in __days){	
 					if ( tl.date == dt) {	
 						// A null owner matches only an entry with a null owner; otherwise Equals
 						// decides.

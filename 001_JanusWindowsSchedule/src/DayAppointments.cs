@@ -7,14 +7,14 @@ namespace Janus.Windows.Schedule
 	/// Appointments of one day, optionally for one owner, looked up from the parent collection when
 	/// the entry is built.
 	/// </summary>
-	internal class JNSY
+	internal class DayAppointments
 	{ 
 		private ScheduleAppointmentCollection parentCollection ;
 		public DateTime date;
 		private ScheduleAppointmentOwner user= null;
 		ArrayList _apps;
 	
-		internal JNSY (ScheduleAppointmentCollection parentCollection, DateTime date, bool AllDay)
+		internal DayAppointments (ScheduleAppointmentCollection parentCollection, DateTime date, bool AllDay)
 		{
 			_apps = new ArrayList() ;
 			this.parentCollection = parentCollection ;
@@ -22,7 +22,7 @@ namespace Janus.Windows.Schedule
 			this._MatchUpTime();
 		}
 
-		internal JNSY (ScheduleAppointmentCollection parentCollection, DateTime date, bool AllDay, ScheduleAppointmentOwner user)
+		internal DayAppointments (ScheduleAppointmentCollection parentCollection, DateTime date, bool AllDay, ScheduleAppointmentOwner user)
 		{
 			_apps = new ArrayList() ;
 			this.parentCollection = parentCollection ;
