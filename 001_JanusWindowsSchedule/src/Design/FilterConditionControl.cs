@@ -6,14 +6,14 @@ using Janus.Windows.Schedule.EditControls;
 namespace Janus.Windows.Schedule.Design
 {
 	/// <summary>
-	/// The condition editor of the filter-condition dialog (JNSD): the condition being edited and
+	/// The condition editor of the filter-condition dialog (FilterConditionDialog): the condition being edited and
 	/// the Schedule whose fields it refers to, shown in the filter editor JNSP.
 	/// </summary>
-	internal class JNSO : UserControl
+	internal class FilterConditionControl : UserControl
 	{
 		private JNSP editor;
 
-		internal JNSO()
+		internal FilterConditionControl()
 		{
 			this.editor = new JNSP();
 			this.editor.Dock = DockStyle.Fill;

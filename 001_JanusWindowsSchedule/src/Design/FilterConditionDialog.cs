@@ -10,15 +10,15 @@ namespace Janus.Windows.Schedule.Design
 	/// Modal dialog that edits a schedule filter condition; the condition is applied only when OK
 	/// is clicked.
 	/// </summary>
-	internal class JNSD : Form
+	internal class FilterConditionDialog : Form
 	{	
-        private JNSO conditionEditor;
+        private FilterConditionControl conditionEditor;
         private Button okButton;
         private Button cancelButton;
 		private System.ComponentModel.Container components = null;
         private IScheduleOwner context;
 
-        internal JNSD()
+        internal FilterConditionDialog()
 		{
 			InitializeComponent();
 		}
@@ -51,7 +51,7 @@ namespace Janus.Windows.Schedule.Design
             }
         }
         private void InitializeComponent() {
-            conditionEditor = new JNSO();
+            conditionEditor = new FilterConditionControl();
             okButton = new System.Windows.Forms.Button();
             cancelButton = new System.Windows.Forms.Button();
             this.SuspendLayout();
