@@ -173,7 +173,7 @@ namespace Janus.Windows.Schedule
 		protected void horizontalScroll_ValueChanged(object sender, EventArgs e)
 		{
 			// Codes 7 and 8 mark the horizontal bar, and 0 and 1 the vertical one. Subclasses such
-			// as JNSN switch on these numbers.
+			// as ScrollableFilterConditionPanel switch on these numbers.
 			OnScrollBarScroll(7);
 		}
 		/// <exclude/>

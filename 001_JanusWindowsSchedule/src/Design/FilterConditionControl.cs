@@ -7,15 +7,15 @@ namespace Janus.Windows.Schedule.Design
 {
 	/// <summary>
 	/// The condition editor of the filter-condition dialog (FilterConditionDialog): the condition being edited and
-	/// the Schedule whose fields it refers to, shown in the filter editor JNSP.
+	/// the Schedule whose fields it refers to, shown in the filter editor FilterConditionPanel.
 	/// </summary>
 	internal class FilterConditionControl : UserControl
 	{
-		private JNSP editor;
+		private FilterConditionPanel editor;
 
 		internal FilterConditionControl()
 		{
-			this.editor = new JNSP();
+			this.editor = new FilterConditionPanel();
 			this.editor.Dock = DockStyle.Fill;
 			this.Controls.Add(this.editor);
 		}

@@ -5,12 +5,12 @@ using System.Windows.Forms;
 namespace Janus.Windows.Schedule.EditControls
 {
 	/// <summary>
-	/// The content of the filter-condition editor (JNSN scrolls it): the condition being edited,
+	/// The content of the filter-condition editor (ScrollableFilterConditionPanel scrolls it): the condition being edited,
 	/// shown in a property grid, the condition as it was before the edit and the Schedule whose
 	/// fields the condition refers to. Changed is raised when the condition is edited,
 	/// SelectedFilterChanged when another condition is chosen.
 	/// </summary>
-	internal class JNSP : UserControl
+	internal class FilterConditionPanel : UserControl
 	{
 		private PropertyGrid grid;
 		private ScheduleFilterCondition selectedCondition;
@@ -21,7 +21,7 @@ namespace Janus.Windows.Schedule.EditControls
 		internal event EventHandler Changed;
 		internal event EventHandler SelectedControlShow;
 
-		internal JNSP()
+		internal FilterConditionPanel()
 		{
 			this.grid = new PropertyGrid();
 			this.grid.Dock = DockStyle.Fill;
@@ -74,7 +74,7 @@ namespace Janus.Windows.Schedule.EditControls
 		}
 
 		/// <summary>This editor when it shows the condition, else null.</summary>
-		internal JNSP HasClosestChildFromCondition(ScheduleFilterCondition condition)
+		internal FilterConditionPanel HasClosestChildFromCondition(ScheduleFilterCondition condition)
 		{
 			return this.selectedCondition == condition ? this : null;
 		}

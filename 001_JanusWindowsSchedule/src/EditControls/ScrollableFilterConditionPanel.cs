@@ -7,19 +7,19 @@ using System.Windows.Forms;
 namespace Janus.Windows.Schedule.EditControls
 {
 	/// <summary>
-	/// Scrollable host for a JNSP condition editor. Scrolling is done by moving the JNSP inside a
+	/// Scrollable host for a FilterConditionPanel condition editor. Scrolling is done by moving the FilterConditionPanel inside a
 	/// clipping panel and keeping _offsetX and _offsetY in step with the bar values.
 	/// </summary>
-	internal class JNSN : ScrollableBase
+	internal class ScrollableFilterConditionPanel : ScrollableBase
 	{
-		private JNSP _contentControl;
+		private FilterConditionPanel _contentControl;
 		private Panel _contentPanel;
         private EventHandler selectedFilterChanged;
         private EventHandler changed;
         private int _offsetX = 0;
 		private int _offsetY = 0;
 
-		public JNSN() : base()
+		public ScrollableFilterConditionPanel() : base()
 		{
             SetStyle(ControlStyles.ResizeRedraw, true);
             InitializeComponents();			
@@ -28,7 +28,7 @@ namespace Janus.Windows.Schedule.EditControls
 		private void InitializeComponents()
 		{
 			this._contentPanel = new Panel();
-			this._contentControl = new JNSP();
+			this._contentControl = new FilterConditionPanel();
             // The editor sits 2 px in and 4 px down. SetHorizontalPos, SetVerticalPos and
             // ClientRectangleContent keep this same margin.
             this._contentControl.Location = new Point(2, 4);
@@ -68,7 +68,7 @@ namespace Janus.Windows.Schedule.EditControls
 			
 				Point location = rcCtrl.Location;
 				// The bounds are converted from the control's own parent into _contentPanel
-				// coordinates, because the control may be nested below the JNSP.
+				// coordinates, because the control may be nested below the FilterConditionPanel.
 				location = selectedControl.Parent.PointToScreen(location);
 				location = _contentPanel.PointToClient(location);
 				rcCtrl.Location = location;
@@ -301,7 +301,7 @@ namespace Janus.Windows.Schedule.EditControls
                 this._contentControl.ForceSelectedCondition(value);
                 // After forcing the condition, the view scrolls to the closest matching child, if
                 // one is found.
-                JNSP child = this._contentControl.HasClosestChildFromCondition(value);
+                FilterConditionPanel child = this._contentControl.HasClosestChildFromCondition(value);
 				if (child != null)
 					ScrollToShow(child);
 			}
