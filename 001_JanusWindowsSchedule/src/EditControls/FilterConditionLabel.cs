@@ -9,9 +9,9 @@ namespace Janus.Windows.Schedule.EditControls
    /// Shows a filter condition. When an end condition is also set, part of the start text is
    /// highlighted.
    /// </summary>
-   internal class JNSK : System.Windows.Forms.Control
+   internal class FilterConditionLabel : System.Windows.Forms.Control
    {
-      public JNSK()
+      public FilterConditionLabel()
       {
          // Double buffering with a full repaint on resize, since the whole client area is drawn
          // here.
