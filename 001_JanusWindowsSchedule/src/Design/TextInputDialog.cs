@@ -7,13 +7,13 @@ namespace Janus.Windows.Schedule.Design {
 	/// A small dialog with one text box; OK and Cancel set DialogResult, so the caller reads
 	/// TextBoxText after ShowDialog returns OK.
 	/// </summary>
-	internal class JNSG : Form {
+	internal class TextInputDialog : Form {
 		private TextBox locationBox;
 		private Label locationLabel;
 		private Button okButton;
                 private Button cancelButton;
 
-		public JNSG() {
+		public TextInputDialog() {
 			locationBox = new TextBox();
 			locationLabel = new Label();
 			okButton = new Button();
@@ -57,7 +57,7 @@ namespace Janus.Windows.Schedule.Design {
 			cancelButton.Text = "ڿۤۤۤڶۧڿ";
 			cancelButton.Click += new EventHandler(this.cancelButton_Click);
 
-			// JNSG
+			// TextInputDialog
 			//
 			AcceptButton = okButton;
 			AutoScaleBaseSize = new Size(5,13);
