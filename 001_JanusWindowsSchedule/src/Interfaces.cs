@@ -43,14 +43,14 @@ namespace Janus.Windows.Schedule
 	}
 
 	/// <summary>Owner of an edit control's style: the pen of its flat border and the notice of a change.</summary>
-	internal interface JNSL
+	internal interface IEditControlStyleOwner
 	{
 		Pen FlatBorderPen { get; }
 		void OnControlStyleChanged();
 	}
 
 	/// <summary>A page of the schedule's designer that edits the object selected in its tree.</summary>
-	internal interface JNSB
+	internal interface IDesignerEditorPage
 	{
 		object SelectedObject { get; set; }
 		bool CommitChanges();
@@ -63,7 +63,7 @@ namespace Janus.Windows.Schedule
 	}
 
 	/// <summary>A tab of the schedule's designer.</summary>
-	internal interface JNSE
+	internal interface IDesignerTab
 	{
 		Schedule Schedule { get; set; }
 		bool CommitChanges();

@@ -145,7 +145,7 @@ namespace Janus.Windows.Schedule.Design
 	}
 
 	/// The designer's "sort" tab: the Schedule has no sort settings of its own, so the tab only says so.
-	internal class JNSH : UserControl, JNSE
+	internal class JNSH : UserControl, IDesignerTab
 	{
 		private Schedule schedule;
 		public JNSH()
@@ -155,10 +155,10 @@ namespace Janus.Windows.Schedule.Design
 			l.Dock = DockStyle.Fill;
 			this.Controls.Add(l);
 		}
-		Schedule JNSE.Schedule { get { return this.schedule; } set { this.schedule = value; } }
-		bool JNSE.CommitChanges() { return true; }
-		void JNSE.Unload() { }
-		event EventHandler JNSE.SelectTab { add { } remove { } }
+		Schedule IDesignerTab.Schedule { get { return this.schedule; } set { this.schedule = value; } }
+		bool IDesignerTab.CommitChanges() { return true; }
+		void IDesignerTab.Unload() { }
+		event EventHandler IDesignerTab.SelectTab { add { } remove { } }
 	}
 
 	/// The designer's wizard verb: opens the property editor on the Schedule.

@@ -15,7 +15,7 @@ namespace Janus.Windows.Schedule.Design
 	#region JNSC
 
 	[ToolboxItem(false)]
-    internal class JNSC : System.Windows.Forms.UserControl, JNSB
+    internal class JNSC : System.Windows.Forms.UserControl, IDesignerEditorPage
 	{
 		private System.ComponentModel.IContainer components;
 		private System.Collections.ICollection Collection;
@@ -191,9 +191,9 @@ namespace Janus.Windows.Schedule.Design
 
 		#endregion
 
-		#region JNSB Members
+		#region IDesignerEditorPage Members
 
-		object JNSB.SelectedObject
+		object IDesignerEditorPage.SelectedObject
 		{
 			get
 			{
@@ -216,7 +216,7 @@ namespace Janus.Windows.Schedule.Design
 				}
 			}
 		}
-        bool JNSB.CommitChanges()
+        bool IDesignerEditorPage.CommitChanges()
         {
             switch (collType)
             {
@@ -237,7 +237,7 @@ namespace Janus.Windows.Schedule.Design
             }
         }
 
-        System.Drawing.Image JNSB.ItemImage
+        System.Drawing.Image IDesignerEditorPage.ItemImage
         {
             get
             {
@@ -257,8 +257,8 @@ namespace Janus.Windows.Schedule.Design
                 list.Refresh();
             }
         }
-		void JNSB.SetSite(System.ComponentModel.ISite site){}
-		void JNSB.Unload(){}
+		void IDesignerEditorPage.SetSite(System.ComponentModel.ISite site){}
+		void IDesignerEditorPage.Unload(){}
         #region Commit Helpers
 
         private bool ValidateFormatConditions()
@@ -417,7 +417,7 @@ namespace Janus.Windows.Schedule.Design
 
         #endregion
 
-        bool JNSB.Support(ToolbarOptions option)
+        bool IDesignerEditorPage.Support(ToolbarOptions option)
         {
             // An option is offered only if it is in supportedOptions and also fits the current
             // state, such as a selection that is not already first for MoveUp.
@@ -614,9 +614,9 @@ namespace Janus.Windows.Schedule.Design
 		}
 		#endregion
 
-		#region JNSB Members
+		#region IDesignerEditorPage Members
 
-		event EventHandler JNSB.SelectedObjectChanged
+		event EventHandler IDesignerEditorPage.SelectedObjectChanged
 		{
 			add
 			{
@@ -628,7 +628,7 @@ namespace Janus.Windows.Schedule.Design
 			}
 		}
 
-		event EventHandler JNSB.RefreshTree
+		event EventHandler IDesignerEditorPage.RefreshTree
 		{
 			add
 			{

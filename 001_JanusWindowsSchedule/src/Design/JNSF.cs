@@ -11,7 +11,7 @@ namespace Janus.Windows.Schedule.Design
 	/// plus a combo for switching the current layout.
 	/// </summary>
 	[ToolboxItem(false)]
-    internal class JNSF : System.Windows.Forms.UserControl, JNSE
+    internal class JNSF : System.Windows.Forms.UserControl, IDesignerTab
 	{
         // Events.
         static object EVENT_SELECTTAB = new object();
@@ -27,7 +27,7 @@ namespace Janus.Windows.Schedule.Design
         private System.Windows.Forms.TreeView tree;
         private Schedule schedule;
         private object selectedItem;
-        private JNSB currentEditor;
+        private IDesignerEditorPage currentEditor;
         internal JNSF()
 		{
 			InitializeComponent();
@@ -44,7 +44,7 @@ namespace Janus.Windows.Schedule.Design
         /// Assigning the same schedule again does nothing, so the tree and layouts are not rebuilt
         /// needlessly.
         /// </summary>
-        Schedule JNSE.Schedule {
+        Schedule IDesignerTab.Schedule {
             get { return schedule; }
             set {
                 if (schedule != value) {
@@ -57,12 +57,12 @@ namespace Janus.Windows.Schedule.Design
         /// Returns false when the open editor refuses its changes; with no editor there is nothing
         /// to commit.
         /// </summary>
-        bool JNSE.CommitChanges() {
+        bool IDesignerTab.CommitChanges() {
             if (currentEditor != null)
                 return currentEditor.CommitChanges();
             return true;
         }
-        void JNSE.Unload()        {
+        void IDesignerTab.Unload()        {
             if (currentEditor != null)
                 currentEditor.Unload();
         }
@@ -369,7 +369,7 @@ namespace Janus.Windows.Schedule.Design
             }
             return null;
         }
-        private JNSB CurrentEditor {
+        private IDesignerEditorPage CurrentEditor {
             get {
                 return currentEditor;
             }
@@ -379,7 +379,7 @@ namespace Janus.Windows.Schedule.Design
         /// Replacing the editor first asks the old one to commit; if it refuses, the old editor
         /// stays and the new one is never attached.
         /// </summary>
-        private void SetCurrentEditor(JNSB value) {
+        private void SetCurrentEditor(IDesignerEditorPage value) {
             if (currentEditor != value) {
                 if (currentEditor != null) {
                     if (!currentEditor.CommitChanges())
@@ -467,7 +467,7 @@ namespace Janus.Windows.Schedule.Design
         /// <summary>
         /// Handlers are kept in the control's Events list under a static key.
         /// </summary>
-        event EventHandler JNSE.SelectTab {
+        event EventHandler IDesignerTab.SelectTab {
             add { Events.AddHandler(EVENT_SELECTTAB, value); }
             remove { Events.RemoveHandler(EVENT_SELECTTAB, value); }
         }

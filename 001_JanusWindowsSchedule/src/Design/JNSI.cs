@@ -9,11 +9,11 @@ using Janus.Windows.Schedule;
 namespace Janus.Windows.Schedule.Design
 {
 	/// <summary>
-	/// Property panel for the object handed in through JNSB.SelectedObject. Toolbar buttons exist
+	/// Property panel for the object handed in through IDesignerEditorPage.SelectedObject. Toolbar buttons exist
 	/// only while that object is a Schedule.
 	/// </summary>
 	[ToolboxItem( false )]
-	internal class JNSI : UserControl, JNSB
+	internal class JNSI : UserControl, IDesignerEditorPage
 	{
 		private System.ComponentModel.IContainer components;
 		private System.Windows.Forms.ToolBar toolbar;
@@ -98,11 +98,11 @@ namespace Janus.Windows.Schedule.Design
 		#endregion
 
 
-		#region JNSB
+		#region IDesignerEditorPage
 
 		// Members
 
-		object JNSB.SelectedObject
+		object IDesignerEditorPage.SelectedObject
 		{
 			get
 			{
@@ -117,23 +117,23 @@ namespace Janus.Windows.Schedule.Design
 			}
 		}
 
-		bool JNSB.CommitChanges()
+		bool IDesignerEditorPage.CommitChanges()
 		{
 			// Nothing on this panel is buffered, so there is never anything to reject.
 			return true;
 		}
 
-		void JNSB.SetSite( ISite site )
+		void IDesignerEditorPage.SetSite( ISite site )
 		{
 		}
 
-		void JNSB.Unload()
+		void IDesignerEditorPage.Unload()
 		{
 		}
 
 		// Interfaces
 
-		Image JNSB.ItemImage
+		Image IDesignerEditorPage.ItemImage
 		{
 			get
 			{
@@ -144,7 +144,7 @@ namespace Janus.Windows.Schedule.Design
 			}
 		}
 
-		bool JNSB.Support( ToolbarOptions option )
+		bool IDesignerEditorPage.Support( ToolbarOptions option )
 		{
 			// _toolbarOptions stays None, so this returns false for every option.
 			return ( _toolbarOptions & option ) != 0;
@@ -208,7 +208,7 @@ namespace Janus.Windows.Schedule.Design
 
 		// Members
 
-		event EventHandler JNSB.SelectedObjectChanged
+		event EventHandler IDesignerEditorPage.SelectedObjectChanged
 		{
 			add
 			{
@@ -220,7 +220,7 @@ namespace Janus.Windows.Schedule.Design
 			}
 		}
 
-		event EventHandler JNSB.RefreshTree
+		event EventHandler IDesignerEditorPage.RefreshTree
 		{
 			add
 			{

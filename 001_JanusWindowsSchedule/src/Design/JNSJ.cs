@@ -21,7 +21,7 @@ namespace Janus.Windows.Schedule.Design
 		private System.Windows.Forms.ImageList images;
 		private Schedule _context;
 		private System.Windows.Forms.TabPage predefSortOperations;
-		private JNSE _currentControl;
+		private IDesignerTab _currentControl;
 
 		internal JNSJ()
 		{
@@ -219,7 +219,7 @@ namespace Janus.Windows.Schedule.Design
 			CurrentTab = tabs.SelectedTab;
 		}
 
-		private JNSE CurrentControl
+		private IDesignerTab CurrentControl
 		{
 			get
 			{

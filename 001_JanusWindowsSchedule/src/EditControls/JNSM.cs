@@ -9,9 +9,9 @@ namespace Janus.Windows.Schedule.EditControls
 	/// Drop-down selector drawn with a ScrollBarStyle. A left click opens a popup menu of Items,
 	/// and picking an entry sets SelectedIndex.
 	/// </summary>
-	internal class JNSM : Control, JNSL
+	internal class JNSM : Control, IEditControlStyleOwner
 	{
-		System.Drawing.Pen JNSL.FlatBorderPen
+		System.Drawing.Pen IEditControlStyleOwner.FlatBorderPen
 		{
 			get
 			{
@@ -19,7 +19,7 @@ namespace Janus.Windows.Schedule.EditControls
 			}
 		}
 
-		void JNSL.OnControlStyleChanged()
+		void IEditControlStyleOwner.OnControlStyleChanged()
 		{
 			Invalidate();						
 		}
