@@ -462,8 +462,8 @@ namespace Janus.Windows.Schedule
 		// Clears the schedule's last clicked appointment if it is this one.
 		internal void ClearLastClicked()
 		{
-			if (this.schedule.y() != null && this.schedule.y().solteza_Appointment.Equals(this.appointment))
-				this.schedule.z();
+			if (this.schedule.GetAppointmentEditor() != null && this.schedule.GetAppointmentEditor().solteza_Appointment.Equals(this.appointment))
+				this.schedule.CommitAppointmentEditor();
 		}
 
 		// Starts toolTipTimer if the appointment may be edited.
@@ -483,7 +483,7 @@ namespace Janus.Windows.Schedule
 			// The timer starts only when no appointment was clicked last or this one was, when the
 			// press landed in the body rather than a move strip, when the timer is not already
 			// running, and when at most one appointment is selected.
-			if (this.schedule.y() == null || this.schedule.y().solteza_Appointment.Equals(this.appointment)){
+			if (this.schedule.GetAppointmentEditor() == null || this.schedule.GetAppointmentEditor().solteza_Appointment.Equals(this.appointment)){
 				if (!this.toolTipTimer.Enabled && this.clickedInBody){
 					if (this.schedule.SelectedAppointments == null || this.schedule.SelectedAppointments.Count <= 1){
 						return true;
@@ -941,9 +941,9 @@ namespace Janus.Windows.Schedule
 			// When the schedule flag agf is set, the appointment clicked last shows no icons.
 			if(this.schedule.editing)
 			{
-				if(this.schedule.y() != null)
+				if(this.schedule.GetAppointmentEditor() != null)
 				{
-					if(this.schedule.y().solteza_Appointment.Equals(this.appointment))
+					if(this.schedule.GetAppointmentEditor().solteza_Appointment.Equals(this.appointment))
 					{
 						return false;
 					}

@@ -56,7 +56,7 @@ namespace Janus.Windows.Schedule
 			// Enter finishes the edit instead of adding a new line to the multiline box.
 			if (keyData == Keys.Enter) 
 			{
-				solteza_schedule.z();
+				solteza_schedule.CommitAppointmentEditor();
 			
 				return true;
 			}
@@ -69,7 +69,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (solteza_schedule.SelectNextAppRow(keyData)) {	return true; }
 					
-					solteza_schedule.z();
+					solteza_schedule.CommitAppointmentEditor();
 				}
 			}
 			// Escape drops the edited text.

@@ -216,7 +216,7 @@ namespace Janus.Windows.Schedule
 		/// <param name="e">A System.ComponentModel.CancelEventArgs that contains the event data. </param>
 		protected internal override void OnScrolling(System.ComponentModel.CancelEventArgs e)
 		{
-			if (!this.x())
+			if (!this.ValidateEditorText())
 				e.Cancel = true;
 		}
 		protected internal override void OnVerticalScroll(ScrollEventType eventType)
@@ -226,7 +226,7 @@ namespace Janus.Windows.Schedule
 				return;
 			if (this.view != ScheduleView.DayView)
 			{
-				if (!this.x()) return;
+				if (!this.ValidateEditorText()) return;
 				switch (eventType)
 				{
 					case ScrollEventType.SmallDecrement:
@@ -334,9 +334,9 @@ namespace Janus.Windows.Schedule
 					this.SimpleScroll();
 				return;
 			}
-			// While x() is false, the scroll bars are pushed back to their stored positions and
+			// While ValidateEditorText() is false, the scroll bars are pushed back to their stored positions and
 			// the content stays where it is.
-			if (!this.x())
+			if (!this.ValidateEditorText())
 			{
 				switch (scrollCode)
 				{

@@ -521,7 +521,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (pressedRenderer != null && pressedRenderer != item)
 			{
-				z();
+				CommitAppointmentEditor();
 			}
 		}
 
@@ -536,7 +536,7 @@ namespace Janus.Windows.Schedule
 				{
 					text = item.Appointment.Text;
 				}
-				a(new AppointmentTextEditor(this, item.Appointment, useDefaultMenu));
+				SetAppointmentEditor(new AppointmentTextEditor(this, item.Appointment, useDefaultMenu));
 				if (view == ScheduleView.DayView && monthItems.Contains(item))
 				{
 					headerControl.Controls.Add(appointmentEditor);
@@ -577,7 +577,7 @@ namespace Janus.Windows.Schedule
 		/// Raises ValidatingAppointmentText. When it is canceled, the editor stays open and false
 		/// is returned. Returns true when no editor exists.
 		/// </summary>
-		internal bool x()
+		internal bool ValidateEditorText()
 		{
 			if (appointmentEditor != null)
 			{
@@ -587,7 +587,7 @@ namespace Janus.Windows.Schedule
 				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
 				if (!validatingAppointmentTextEventArgs.Cancel)
 				{
-					a((AppointmentTextEditor)null);
+					SetAppointmentEditor((AppointmentTextEditor)null);
 				}
 				else
 				{
@@ -598,7 +598,7 @@ namespace Janus.Windows.Schedule
 			return true;
 		}
 
-		internal AppointmentTextEditor y()
+		internal AppointmentTextEditor GetAppointmentEditor()
 		{
 			return appointmentEditor;
 		}
@@ -607,7 +607,7 @@ namespace Janus.Windows.Schedule
 		/// A null editor is ignored unless abr is set. Before the old editor is disposed, its text
 		/// is written to its appointment.
 		/// </summary>
-		internal void a(AppointmentTextEditor editor)
+		internal void SetAppointmentEditor(AppointmentTextEditor editor)
 		{
 			if (appointmentEditor != editor)
 			{
@@ -646,12 +646,12 @@ namespace Janus.Windows.Schedule
 		/// <summary>
 		/// The appointment is deselected only when validation accepted the text.
 		/// </summary>
-		internal void z()
+		internal void CommitAppointmentEditor()
 		{
 			if (editing && appointmentEditor != null)
 			{
 				ScheduleAppointment sf = appointmentEditor.solteza_Appointment;
-				if (x())
+				if (ValidateEditorText())
 				{
 					sf.Selected = false;
 				}
@@ -1309,9 +1309,9 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public void EndEdit()
 		{
-			if (y() != null)
+			if (GetAppointmentEditor() != null)
 			{
-				z();
+				CommitAppointmentEditor();
 			}
 		}
 
@@ -1320,9 +1320,9 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		public void EndEdit(bool cancel)
 		{
-			if (y() != null)
+			if (GetAppointmentEditor() != null)
 			{
-				b(y().solteza_Appointment);
+				b(GetAppointmentEditor().solteza_Appointment);
 			}
 		}
 
@@ -1335,7 +1335,7 @@ namespace Janus.Windows.Schedule
 			// lookup is repeated.
 			if (allowEdit && appointments.Contains(appointment))
 			{
-				z();
+				CommitAppointmentEditor();
 				currentAppointment = appointment;
 				currentAppointment.Selected = true;
 				EnsureVisible(appointment);

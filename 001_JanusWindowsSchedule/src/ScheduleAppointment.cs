@@ -811,7 +811,7 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				if (this.Schedule != null && this.schedule.y() != null && this.Schedule.y().solteza_Appointment == this)
+				if (this.Schedule != null && this.schedule.GetAppointmentEditor() != null && this.Schedule.GetAppointmentEditor().solteza_Appointment == this)
 					return true;
 				else
 					return false;
