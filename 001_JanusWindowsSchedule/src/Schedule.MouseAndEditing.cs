@@ -587,7 +587,7 @@ namespace Janus.Windows.Schedule
 				OnValidatingAppointmentText(validatingAppointmentTextEventArgs);
 				if (!validatingAppointmentTextEventArgs.Cancel)
 				{
-					SetAppointmentEditor((AppointmentTextEditor)null);
+					SetAppointmentEditor(null);
 				}
 				else
 				{
