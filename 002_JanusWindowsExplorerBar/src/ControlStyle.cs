@@ -306,10 +306,10 @@ namespace Janus.Windows.ExplorerBar
             {
                 // Shades are blends of black or white with the control colour; the weights are 0.5
                 // for dark, 0.75 for dark-dark and 0.75 for light-light.
-                this.SetScrollBarControlDark(JNSL.GetColor(Color.Black, this.scrollBarControlColor, 0.5f));
-                this.SetScrollBarControlDarkDark(JNSL.GetColor(Color.Black, this.scrollBarControlColor, 0.75f));
+                this.SetScrollBarControlDark(PaintHelper.GetColor(Color.Black, this.scrollBarControlColor, 0.5f));
+                this.SetScrollBarControlDarkDark(PaintHelper.GetColor(Color.Black, this.scrollBarControlColor, 0.75f));
                 this.SetScrollBarControlLight(this.scrollBarControlColor);
-                this.SetScrollBarControlLightLight(JNSL.GetColor(Color.White, this.scrollBarControlColor, 0.75f));
+                this.SetScrollBarControlLightLight(PaintHelper.GetColor(Color.White, this.scrollBarControlColor, 0.75f));
             }
             // The scroll bar brush's checker pattern is built from the control colour and its
             // light-light shade, so it is rebuilt even when ScrollBarColor itself is unchanged.
@@ -729,7 +729,7 @@ namespace Janus.Windows.ExplorerBar
         internal Brush GetHoverBrush()
         {
             if (this.fteHoverBlend == null)
-                this.fteHoverBlend = new SolidBrush(JNSL.GetColor(this.hoverBlendColor, this.hoverBaseColor, this.hoverBlend));
+                this.fteHoverBlend = new SolidBrush(PaintHelper.GetColor(this.hoverBlendColor, this.hoverBaseColor, this.hoverBlend));
             return this.fteHoverBlend;
         }
 
@@ -737,7 +737,7 @@ namespace Janus.Windows.ExplorerBar
         internal Brush GetHoverSelectedBrush()
         {
             if (this.fteHoverSelectedBlend == null)
-                this.fteHoverSelectedBlend = new SolidBrush(JNSL.GetColor(this.hoverBlendColor, this.hoverBaseColor, this.hoverSelectedBlend));
+                this.fteHoverSelectedBlend = new SolidBrush(PaintHelper.GetColor(this.hoverBlendColor, this.hoverBaseColor, this.hoverSelectedBlend));
             return this.fteHoverSelectedBlend;
         }
 
@@ -789,14 +789,14 @@ namespace Janus.Windows.ExplorerBar
 					case ScrollBarAppearance.Flat:
 					case ScrollBarAppearance.FlatBorderless:
 						backBrush = this.GetHoverSelectedBrush();
-						bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+						bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
                         break;
 					case ScrollBarAppearance.Regular:
-						bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+						bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
 						break;
 					case ScrollBarAppearance.PopUp:
 					case ScrollBarAppearance.Light3D:
-						bounds = JNSL.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.SunkenLight3D);
+						bounds = PaintHelper.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.SunkenLight3D);
 						break;
 				}
 			}
@@ -805,45 +805,45 @@ namespace Janus.Windows.ExplorerBar
 				switch (this.appearance)
 				{
 					case ScrollBarAppearance.Regular:
-						bounds = JNSL.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.Raised);
+						bounds = PaintHelper.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.Raised);
 						break;
 					case ScrollBarAppearance.Light3D:
-						bounds = JNSL.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.RaisedLight3D);
+						bounds = PaintHelper.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.RaisedLight3D);
 						break;
 					case ScrollBarAppearance.FlatBorderless:
 						if (isMouseOver)
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
 							backBrush = this.GetHoverBrush();
 						}
 						break;
 					case ScrollBarAppearance.Flat:
 						if (isMouseOver)
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
 							backBrush = this.GetHoverBrush();
 						}
 						else if (this.RootGroup != null)
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
 						}
 						else
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
 						}
 						break;
 					case ScrollBarAppearance.PopUp:
 						if (isMouseOver)
 						{
-							bounds = JNSL.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.RaisedLight3D);
+							bounds = PaintHelper.DrawBorder(graphics, this, bounds, Janus.Windows.ExplorerBar.BorderStyle.RaisedLight3D);
 						}
 						else if (this.RootGroup != null)
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
 						}
 						else
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
 						}
 						break;
 				}
@@ -864,14 +864,14 @@ namespace Janus.Windows.ExplorerBar
 					case ScrollBarAppearance.Flat:
 					case ScrollBarAppearance.FlatBorderless:
                         baseBrush = this.GetHoverSelectedBrush();
-						bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+						bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
                         break;
 					case ScrollBarAppearance.Regular:
-						bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+						bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
 						break;
 					case ScrollBarAppearance.PopUp:
 					case ScrollBarAppearance.Light3D:
-                        bounds = JNSL.DrawBorder(graphics, this, bounds, BorderStyle.SunkenLight3D);
+                        bounds = PaintHelper.DrawBorder(graphics, this, bounds, BorderStyle.SunkenLight3D);
 						break;
 				}
 			}
@@ -880,45 +880,45 @@ namespace Janus.Windows.ExplorerBar
 				switch (this.appearance)
 				{
 					case ScrollBarAppearance.Regular:
-                        bounds = JNSL.DrawBorder(graphics, this, bounds, BorderStyle.Raised);
+                        bounds = PaintHelper.DrawBorder(graphics, this, bounds, BorderStyle.Raised);
                         break;
 					case ScrollBarAppearance.Light3D:
-                        bounds = JNSL.DrawBorder(graphics, this, bounds, BorderStyle.RaisedLight3D);
+                        bounds = PaintHelper.DrawBorder(graphics, this, bounds, BorderStyle.RaisedLight3D);
                         break;
                     case ScrollBarAppearance.FlatBorderless:
                         if (mouseOver)
                         {
-                            bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+                            bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
                             baseBrush = this.GetHoverBrush();
                         }
                         break;
                     case ScrollBarAppearance.Flat:
                         if (mouseOver)
                         {
-                            bounds = JNSL.DrawBorder(graphics, this.GetHoverPen(), bounds);
+                            bounds = PaintHelper.DrawBorder(graphics, this.GetHoverPen(), bounds);
                             baseBrush = this.GetHoverBrush();
                         }
                         else if (this.RootGroup != null)
                         {
-                            bounds = JNSL.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
+                            bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
                         }
                         else
                         {
-                            bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+                            bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
                         }
 						break;
 					case ScrollBarAppearance.PopUp:
 						if (mouseOver)
 						{
-							bounds = JNSL.DrawBorder(graphics, this, bounds, BorderStyle.RaisedLight3D);
+							bounds = PaintHelper.DrawBorder(graphics, this, bounds, BorderStyle.RaisedLight3D);
 						}
 						else if (this.RootGroup != null)
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarFramePen(), bounds);
 						}
 						else
 						{
-							bounds = JNSL.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
+							bounds = PaintHelper.DrawBorder(graphics, this.GetScrollBarControlDarkPen(), bounds);
 						}
 						break;
 				}

@@ -103,7 +103,7 @@ namespace Janus.Windows.ExplorerBar
             Rectangle bounds, bool isGroup)
         {
             if (disabledTextBrush == null)
-                disabledTextBrush = JNSL.GetBrush(SystemColors.GrayText, alpha, alphaMode);
+                disabledTextBrush = PaintHelper.GetBrush(SystemColors.GrayText, alpha, alphaMode);
             if (disabledTextBrush != null)
                 graphics.DrawString(text, font, disabledTextBrush, bounds, format);
         }
@@ -213,7 +213,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 //Draw border
                 Color color = BackColor;
-                innerBounds = JNSL.DrawBorder(graphics, color, flatBorderColor, ClientRectangle, EffectiveBorderStyle);
+                innerBounds = PaintHelper.DrawBorder(graphics, color, flatBorderColor, ClientRectangle, EffectiveBorderStyle);
                 return;
             }
             if (themeBuilder == null)
@@ -227,18 +227,18 @@ namespace Janus.Windows.ExplorerBar
             {
                 Pen penBorder = new Pen(themeBuilder.borderColor);
                 innerBounds =
-                            JNSL.DrawBorder(graphics, penBorder, ClientRectangle);
+                            PaintHelper.DrawBorder(graphics, penBorder, ClientRectangle);
                 penBorder.Dispose();
                 penBorder = null;
                 return;
             }
             //draw border
             innerBounds =
-                JNSL.DrawBorder(graphics, themeBuilder.BorderPen, ClientRectangle);
+                PaintHelper.DrawBorder(graphics, themeBuilder.BorderPen, ClientRectangle);
 
             //Draw the control's ClientRectangle highlight
             innerBounds =
-                JNSL.DrawBorder(graphics, SystemPens.ControlLightLight, innerBounds);
+                PaintHelper.DrawBorder(graphics, SystemPens.ControlLightLight, innerBounds);
         }
 
         private void UpdateTheme()
@@ -399,7 +399,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 //Workaround to get Mouse down on Inactive Window.
                 if (selectable)
-                    JNSL.Focus(this);
+                    PaintHelper.Focus(this);
                 ExplorerBarGroup group = GetGroup(e.X, e.Y);
                 if (group != null && group.Enabled && Enabled)
                 {
@@ -506,7 +506,7 @@ namespace Janus.Windows.ExplorerBar
                 if (activeItem != null)
                 {
                     if (!ActiveItem.Container && !Focused)
-                        JNSL.Focus(this);
+                        PaintHelper.Focus(this);
                     activeGroup = null;
                 }
                 SelectedItem = nSelItem;

@@ -96,7 +96,7 @@ namespace Janus.Windows.ExplorerBar
                               
                     // The rectangle returned by the border drawing is stored in innerBounds. It is used for
                     // the watermark and by EnsureVisible as the visible bounds.
-                    this.innerBounds = JNSL.DrawBorder(g, col, this.flatBorderColor, ClientRectangle, this.BorderStyle);
+                    this.innerBounds = PaintHelper.DrawBorder(g, col, this.flatBorderColor, ClientRectangle, this.BorderStyle);
 				}
 				else
 				{
@@ -108,12 +108,12 @@ namespace Janus.Windows.ExplorerBar
 					if (this.VisualStyleAreas.BorderStyle == VisualStyle.Office2003 ||
 						(this.VisualStyleAreas.BorderStyle == VisualStyle.Default && this.VisualStyle == VisualStyle.Office2003))
 					{
-						this.innerBounds = JNSL.DrawBorder(g, SystemPens.ControlLightLight, rect);
+						this.innerBounds = PaintHelper.DrawBorder(g, SystemPens.ControlLightLight, rect);
 					}
 					else
 					{
-						this.innerBounds = JNSL.DrawBorder(g,this.themeBuilder.BorderPen ,rect);
-						this.innerBounds = JNSL.DrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
+						this.innerBounds = PaintHelper.DrawBorder(g,this.themeBuilder.BorderPen ,rect);
+						this.innerBounds = PaintHelper.DrawBorder(g, SystemPens.ControlLightLight, this.innerBounds);
 					}
 				}
 			}

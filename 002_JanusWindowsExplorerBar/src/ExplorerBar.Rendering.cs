@@ -760,7 +760,7 @@ namespace Janus.Windows.ExplorerBar
 					
 					if((hov || fcs) && this.GetVisualStyle(ExplorerArea.HoverItem) == VisualStyle.Office2003 )
 					{
-						JNSL.DrawBorder(dc, SystemPens.Highlight, rect);
+						PaintHelper.DrawBorder(dc, SystemPens.Highlight, rect);
 					}
 				}
 			
@@ -907,7 +907,7 @@ namespace Janus.Windows.ExplorerBar
 
 							tmpDrawRect.Inflate(-1, -1);
 							pen.DashStyle = DashStyle.Dash;
-							JNSL.DrawBorder(dc, pen, tmpDrawRect);
+							PaintHelper.DrawBorder(dc, pen, tmpDrawRect);
 							pen.Dispose();
 							pen = null;
 

@@ -267,7 +267,7 @@ namespace Janus.Windows.ExplorerBar
                 group = null;
             }
 
-			if (ContainsFocus) JNSL.Focus(owner);
+			if (ContainsFocus) PaintHelper.Focus(owner);
 
             // Fixed : When we go out of the ExplorerBar designer mode, and no ExplorerBarContainerControl
             // was yet missing AND we resize the container before this last instruction, the ExBar crashes 

@@ -1218,13 +1218,13 @@ namespace Janus.Windows.ExplorerBar
                 // The brush is built once and kept. Later changes to ForeColor or alpha do not
                 // reach it until DisposeResources clears it.
                 if (foreColorBrush == null)
-                    foreColorBrush = JNSL.GetBrush(ForeColor, alpha, foreColorAlphaMode);
+                    foreColorBrush = PaintHelper.GetBrush(ForeColor, alpha, foreColorAlphaMode);
                 return foreColorBrush;
             }
         }
         internal Brush CreateForeColorBrush()
         {
-            return JNSL.GetBrush(ForeColor, alpha, foreColorAlphaMode);
+            return PaintHelper.GetBrush(ForeColor, alpha, foreColorAlphaMode);
         }
         
         /// <summary>
@@ -1403,17 +1403,17 @@ namespace Janus.Windows.ExplorerBar
                     case PredefinedStyle.GroupBackground:
                         this.DefaultForeColor = System.Drawing.Color.Blue;
                         defaultBackgroundGradientMode = BackgroundGradientMode.Vertical;
-                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.15f);
-                        this.DefaultBackColorGradient = JNSL.GetColor(System.Drawing.SystemColors.Control, SystemColors.Window, 0.2f);
+                        this.DefaultBackColor = PaintHelper.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.15f);
+                        this.DefaultBackColorGradient = PaintHelper.GetColor(System.Drawing.SystemColors.Control, SystemColors.Window, 0.2f);
                         break;
                     case PredefinedStyle.Group:
                         defaultBackgroundGradientMode = BackgroundGradientMode.Horizontal;
-                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.42f);
-                        this.DefaultBackColorGradient = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.7f);
+                        this.DefaultBackColor = PaintHelper.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.42f);
+                        this.DefaultBackColorGradient = PaintHelper.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.7f);
                         break;
                     case PredefinedStyle.ControlBackground:
                         defaultBackgroundGradientMode = BackgroundGradientMode.Vertical;
-                        this.DefaultBackColor = JNSL.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.5f);
+                        this.DefaultBackColor = PaintHelper.GetColor(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.5f);
                         this.DefaultBackColorGradient = System.Drawing.SystemColors.Control;
                         break;
                     case PredefinedStyle.SpecialGroup:
@@ -1423,13 +1423,13 @@ namespace Janus.Windows.ExplorerBar
                         defaultForeColor = Color.White;
                         break;
                     case PredefinedStyle.Selected:
-                        defaultBackColor = JNSL.GetColor(SystemColors.Highlight, SystemColors.Window, 0.5f);
+                        defaultBackColor = PaintHelper.GetColor(SystemColors.Highlight, SystemColors.Window, 0.5f);
                         defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
                         defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
                         break;
                     case PredefinedStyle.Hot: 
-                        Color col = JNSL.GetColor(SystemColors.Control, SystemColors.Highlight, 0.1f);
-                        Color col2 = JNSL.GetColor(col, SystemColors.Window, .33f);
+                        Color col = PaintHelper.GetColor(SystemColors.Control, SystemColors.Highlight, 0.1f);
+                        Color col2 = PaintHelper.GetColor(col, SystemColors.Window, .33f);
                         // Average brightness of col2 on a 0 to 1 scale. Example: R=G=B=230 gives
                         // 230/255 ≈ 0.90, which is at least 0.85, so the darkening branch runs.
                         float colLight = (col2.R + col2.G + col2.B) / 3f / 255;
@@ -1439,7 +1439,7 @@ namespace Janus.Windows.ExplorerBar
                             // black using weight 1 - diff before it is mixed with Window. At a
                             // brightness of 0.90, diff is 0.45, so the weight is 0.55.
                             float diff = colLight - .45f;
-                            this.DefaultBackColor = JNSL.GetColor(JNSL.GetColor(col, Color.Black, 1 - diff), SystemColors.Window, 0.33f);
+                            this.DefaultBackColor = PaintHelper.GetColor(PaintHelper.GetColor(col, Color.Black, 1 - diff), SystemColors.Window, 0.33f);
                         }
                         else
                             this.DefaultBackColor = col2;

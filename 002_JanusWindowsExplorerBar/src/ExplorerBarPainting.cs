@@ -51,7 +51,7 @@ namespace Janus.Windows.ExplorerBar
 				ExplorerBarFormatStyle itemsStyle = style.Merge(this.itemsFormatStyle).Merge(group.ItemsFormatStyle);
 				this.DrawGroups(g, group, clip, itemsStyle, itemsStyle.ForeColor);
 				if (this.UseFlatBorder(group))
-					JNSL.DrawBorder(g, SystemPens.ControlDark, Rectangle.FromLTRB(group.ContainerBounds.Left, group.HeaderBounds.Bottom, group.ContainerBounds.Right, group.ContainerBounds.Bottom));
+					PaintHelper.DrawBorder(g, SystemPens.ControlDark, Rectangle.FromLTRB(group.ContainerBounds.Left, group.HeaderBounds.Bottom, group.ContainerBounds.Right, group.ContainerBounds.Bottom));
 			}
 			style.DisposeResources();
 		}

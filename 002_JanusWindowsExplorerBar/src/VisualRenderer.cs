@@ -84,10 +84,10 @@ namespace Janus.Windows.ExplorerBar
                 {
                     // The theme handle is closed right after the color is read, so no handle
                     // outlives this call.
-                    IntPtr pStyle = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
-                    int winColor = JNSM.GetThemeSysColor(pStyle, 13);
+                    IntPtr pStyle = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
+                    int winColor = NativeMethods.GetThemeSysColor(pStyle, 13);
                     Color color = ColorTranslator.FromOle(winColor);
-                    JNSM.CloseThemeData(ref pStyle);
+                    NativeMethods.CloseThemeData(ref pStyle);
                     pStyle = IntPtr.Zero;
                     
                     // The highlight color is matched exactly against three fixed RGB triples; any
@@ -169,13 +169,13 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		private static bool IsThemingActive()
 		{
-			int version = JNSM.GetThemeAppProperties();
+			int version = NativeMethods.GetThemeAppProperties();
 
 			// Only the lowest bit of the returned value is tested; the remaining bits are ignored
 			// here.
 			bool isWinXp = (version & 0x1) != 0;
 			
-			return isWinXp && JNSM.IsThemeActive();
+			return isWinXp && NativeMethods.IsThemeActive();
 		}
 		#endregion
 		
@@ -193,40 +193,40 @@ namespace Janus.Windows.ExplorerBar
 			
 			// Each theme handle is opened, read and closed before the next one is opened, so only
 			// one is held at a time.
-			IntPtr theme = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
-			int winColor = JNSM.GetThemeSysColor(theme, 15);
+			IntPtr theme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
+			int winColor = NativeMethods.GetThemeSysColor(theme, 15);
 			buttonFaceColor = ColorTranslator.FromOle(winColor);
-			winColor = JNSM.GetThemeSysColor(theme, 18);
+			winColor = NativeMethods.GetThemeSysColor(theme, 18);
 			buttonTextColor = ColorTranslator.FromOle(winColor);
 			// The value is written through winColor, so winColor keeps its previous contents if
 			// the call leaves it unchanged.
-			JNSM.GetThemeColor(theme, 1, 1, 3823, ref winColor);
+			NativeMethods.GetThemeColor(theme, 1, 1, 3823, ref winColor);
 			accentHintColor = ColorTranslator.FromOle(winColor);
 			lightColor = SystemColors.ControlLightLight;
 			darkColor = SystemColors.ControlDark;
-			JNSM.CloseThemeData(ref theme);
+			NativeMethods.CloseThemeData(ref theme);
 			
-			theme = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒮᓁᒹᒵᒸᒻᒮᒻᒫᒪᒻ"));
-			JNSM.GetThemeColor(theme, 12, 1, 3802, ref winColor);
+			theme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒮᓁᒹᒵᒸᒻᒮᒻᒫᒪᒻ"));
+			NativeMethods.GetThemeColor(theme, 12, 1, 3802, ref winColor);
 			specialHeaderColor = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 12, 1, 3803, ref winColor);
+			NativeMethods.GetThemeColor(theme, 12, 1, 3803, ref winColor);
 			specialHeaderTextColor = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 8, 1, 3810, ref winColor);
+			NativeMethods.GetThemeColor(theme, 8, 1, 3810, ref winColor);
 			normalHeaderColor = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 1, 1, 3810, ref winColor);
+			NativeMethods.GetThemeColor(theme, 1, 1, 3810, ref winColor);
 			headerGradientStart = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 1, 1, 3811, ref winColor);
+			NativeMethods.GetThemeColor(theme, 1, 1, 3811, ref winColor);
 			headerGradientEnd = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 5, 1, 3802, ref winColor);
+			NativeMethods.GetThemeColor(theme, 5, 1, 3802, ref winColor);
 			groupBackColor = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 8, 1, 3803, ref winColor);
+			NativeMethods.GetThemeColor(theme, 8, 1, 3803, ref winColor);
 			normalHeaderTextColor = ColorTranslator.FromOle(winColor);
-			JNSM.GetThemeColor(theme, 8, 2, 3803, ref winColor);
+			NativeMethods.GetThemeColor(theme, 8, 2, 3803, ref winColor);
 			normalHeaderHotTextColor = ColorTranslator.FromOle(winColor);
-			JNSM.CloseThemeData(ref theme);
+			NativeMethods.CloseThemeData(ref theme);
 			
-			theme = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
-			int highlightColor = JNSM.GetThemeSysColor(theme, 13);
+			theme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
+			int highlightColor = NativeMethods.GetThemeSysColor(theme, 13);
 			Color color = ColorTranslator.FromOle(highlightColor);
 			// When the highlight matches none of the three schemes, the office2003 colors, item
 			// gradient colors and itemBorderColor keep their default value, which is Color.Empty.
@@ -283,12 +283,12 @@ namespace Janus.Windows.ExplorerBar
 			selectedHoverGradientEnd = Color.FromArgb(247, 218, 124);
 			hoverGradientStart = Color.FromArgb(251, 230, 148);
 			hoverGradientEnd = Color.FromArgb(238, 149, 21);
-			JNSM.CloseThemeData(ref theme);
+			NativeMethods.CloseThemeData(ref theme);
 			
-			theme = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒬᓘᓖᓋᓘᒫᓘᓡ"));
-			JNSM.GetThemeColor(theme, 1, 1, 3801, ref winColor);
+			theme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒬᓘᓖᓋᓘᒫᓘᓡ"));
+			NativeMethods.GetThemeColor(theme, 1, 1, 3801, ref winColor);
 			borderColor = ColorTranslator.FromOle(winColor);
-			JNSM.CloseThemeData(ref theme);
+			NativeMethods.CloseThemeData(ref theme);
 		}
 		
 		/// <summary>
@@ -639,7 +639,7 @@ namespace Janus.Windows.ExplorerBar
 				if (aVisualStyle == VisualStyle.Office2003)
 				{
 					Pen paintPen = new Pen(itemBorderColor);
-					JNSL.DrawBorder(g, paintPen, textRect);
+					PaintHelper.DrawBorder(g, paintPen, textRect);
 					paintPen.Dispose();
 					paintPen = null;
 				}
@@ -703,7 +703,7 @@ namespace Janus.Windows.ExplorerBar
 			
 			// The border is drawn even when the rectangle is too small for the fill.
 			Pen paintPen = new Pen(itemBorderColor);
-			JNSL.DrawBorder(g, paintPen, textRect);
+			PaintHelper.DrawBorder(g, paintPen, textRect);
 			paintPen.Dispose();
 			paintPen = null;
 		}

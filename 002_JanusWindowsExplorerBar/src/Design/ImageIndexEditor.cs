@@ -150,7 +150,7 @@ namespace Janus.Windows.ExplorerBar.Design
             // it.
             Rectangle itemRect = new Rectangle(bounds.Left + 1, bounds.Top + 1, 18, bounds.Height - 2);
 
-            itemRect = JNSL.DrawBorder(g, SystemPens.WindowFrame, itemRect);
+            itemRect = PaintHelper.DrawBorder(g, SystemPens.WindowFrame, itemRect);
             g.FillRectangle(SystemBrushes.Window, itemRect);
 
             string imageText = "";

@@ -17,7 +17,7 @@ namespace Janus.Windows.ExplorerBar.Internal
 		public ThemeButtonRenderer()
 		{
 			// The handle stays open for the life of this object until CloseTheme is called.
-			themeHandle = JNSM.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
+			themeHandle = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
         }
         
         /// <summary>
@@ -40,7 +40,7 @@ namespace Janus.Windows.ExplorerBar.Internal
             {
                 // The handle is passed by reference; IsThemeOpen relies on it becoming zero after
                 // closing.
-                JNSM.CloseThemeData(ref themeHandle);
+                NativeMethods.CloseThemeData(ref themeHandle);
             }
         }
         
@@ -57,8 +57,8 @@ namespace Janus.Windows.ExplorerBar.Internal
 			// until the handle is released.
 			IntPtr prGraphics = g.GetHdc();
 
-			JNSM.RC rect = JNSM.RC.FromRectangle(ArrowRect);
-			JNSM.DrawThemeBackground(themeHandle, prGraphics, iPartId, iStateId, rect, rect);
+			NativeMethods.RC rect = NativeMethods.RC.FromRectangle(ArrowRect);
+			NativeMethods.DrawThemeBackground(themeHandle, prGraphics, iPartId, iStateId, rect, rect);
 			// Releasing the device context needs unmanaged code permission, asserted only around
 			// that call and always reverted.
 			SecurityPermission permission = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);

@@ -6,9 +6,9 @@ using System.Security;								// Needed for SuppressUmanagedCodeSecurityAttribut
 namespace Janus.Windows.ExplorerBar
 {
 	[SuppressUnmanagedCodeSecurity()]
-	internal class JNSM
+	internal class NativeMethods
 	{
-		internal JNSM()
+		internal NativeMethods()
 		{
 		}
 

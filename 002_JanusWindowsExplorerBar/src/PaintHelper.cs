@@ -12,7 +12,7 @@ namespace Janus.Windows.ExplorerBar
 	/// <summary>
 	/// Helper class for the .NET framework.
 	/// </summary>
-	internal class JNSL
+	internal class PaintHelper
 	{
 		/// <summary>
 		/// Asserting the permission lets Focus run even when calling code lacks UIPermission;
@@ -180,10 +180,10 @@ namespace Janus.Windows.ExplorerBar
             {
                 // Shades are derived by blending the back colour with black or white; with
                 // backColor (200,200,200), dark is (100,100,100).
-                dark = JNSL.GetColor(Color.Black, backColor, .50f);
-                darkDark = JNSL.GetColor(Color.Black, backColor, .75f);
+                dark = PaintHelper.GetColor(Color.Black, backColor, .50f);
+                darkDark = PaintHelper.GetColor(Color.Black, backColor, .75f);
                 light = backColor;
-                lightLight = JNSL.GetColor(Color.White, backColor, .75f);
+                lightLight = PaintHelper.GetColor(Color.White, backColor, .75f);
             }
 
             // Pen used to draw the border lines.
