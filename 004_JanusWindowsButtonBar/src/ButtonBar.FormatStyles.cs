@@ -203,18 +203,18 @@ namespace Janus.Windows.ButtonBar
             if (imageEnabled && drawHot)
             {
                 imageRect.Offset(1, 1);
-                JNSN.a(graphics, item.Icon, image, imageRect);
+                PaintHelper.a(graphics, item.Icon, image, imageRect);
             }
             else if (this.largeImageList != null)
             {
                 int imageIndex = this.b(item);
-                JNSN.DrawImage(graphics, item.Icon, image, imageIndex,
+                PaintHelper.DrawImage(graphics, item.Icon, image, imageIndex,
                     this.largeImageList, imageEnabled, imageRect,
                     style.BackColor);
             }
             else
             {
-                JNSN.DrawImage(graphics, item.Icon, image, -1,
+                PaintHelper.DrawImage(graphics, item.Icon, image, -1,
                     null, imageEnabled, imageRect,
                     style.BackColor);
             }

@@ -402,7 +402,7 @@ namespace Janus.Windows.ButtonBar
 			if (bDisabled)	{
 				// The disabled path draws a single GrayText pass, then disposes and nulls
 				// tempBrushDark. That forces the next enabled call to rebuild both cached brushes.
-				tempBrushDark = JNSN.GetBrush(SystemColors.GrayText, alphaTransparency, aii);
+				tempBrushDark = PaintHelper.GetBrush(SystemColors.GrayText, alphaTransparency, aii);
 				if (tempBrushDark != null)  {
 					// Now draw the text.
 					g.DrawString(s, f, tempBrushDark, rc, alignStringFormat);				
@@ -414,8 +414,8 @@ namespace Janus.Windows.ButtonBar
 			
 			// Not Disabled.
 			if (drawStringColor != color || tempBrushDark == null) {
-				tempBrushBright = JNSN.GetBrush(ControlPaint.LightLight(color), alphaTransparency, aii);
-				tempBrushDark = JNSN.GetBrush(ControlPaint.Dark(color, 0f), alphaTransparency, this.AlphaMode);
+				tempBrushBright = PaintHelper.GetBrush(ControlPaint.LightLight(color), alphaTransparency, aii);
+				tempBrushDark = PaintHelper.GetBrush(ControlPaint.Dark(color, 0f), alphaTransparency, this.AlphaMode);
 				drawStringColor = color;
 			}
 
@@ -892,7 +892,7 @@ namespace Janus.Windows.ButtonBar
 
 				if (IsThemed(ThemedArea.Groups) == false) {
 					imageIndex = b(group);
-					JNSN.DrawImage(g, group.Icon, groupImg, imageIndex, this.smallImageList,
+					PaintHelper.DrawImage(g, group.Icon, groupImg, imageIndex, this.smallImageList,
 						bEnabled, rcText, fmtStyleHeader.BackColor);
 				}
 			}

@@ -153,10 +153,10 @@ namespace Janus.Windows.ButtonBar
 		{
 			// initialize images
 			this.internalImageList.Images.Clear();
-			Image imageNavyBlue = JNSN.getImageVS2003("NavyImage.bmp");
-			Image imageSilver = JNSN.getImageVS2003("SilverImage.bmp");
-			Image imageOlive = JNSN.getImageVS2003("OliveImage.bmp");
-			Image imageRoyal = JNSN.getImageVS2003("RoyalImage.bmp");
+			Image imageNavyBlue = PaintHelper.getImageVS2003("NavyImage.bmp");
+			Image imageSilver = PaintHelper.getImageVS2003("SilverImage.bmp");
+			Image imageOlive = PaintHelper.getImageVS2003("OliveImage.bmp");
+			Image imageRoyal = PaintHelper.getImageVS2003("RoyalImage.bmp");
 			// Images that cannot be found are skipped, so the indexes of the following images in
 			// internalImageList move down.
 			if (imageNavyBlue != null) internalImageList.Images.Add(imageNavyBlue);
@@ -176,8 +176,8 @@ namespace Janus.Windows.ButtonBar
 			this.a(true);
 			this.previousSelItem = null;
 			this.previousSelRect = Rectangle.Empty;
-			this.primaryHelper = new JNSP(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.internalImageList);
-			this.secondaryHelper = new JNSP(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.internalImageList);
+			this.primaryHelper = new ScrollButton(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.internalImageList);
+			this.secondaryHelper = new ScrollButton(this, 1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor, this.internalImageList);
 			// The header group's scroll button scrolls up, and the body group's scroll button
 			// scrolls down.
 			this.primaryHelper.ScrollClick+=new EventHandler(HeaderGroup_Click);

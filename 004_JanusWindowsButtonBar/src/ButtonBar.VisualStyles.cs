@@ -863,13 +863,13 @@ namespace Janus.Windows.ButtonBar
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
 					Pen linePen = new Pen(scrollHelper.office2003Border);
-					rec = JNSN.a(grfx, linePen, rec);
+					rec = PaintHelper.a(grfx, linePen, rec);
 					linePen.Dispose();
 					linePen = null;
 				}
 				else
 				{
-					rec = JNSN.a(grfx, scrollHelper.GetButtonBorderPen(), rec);
+					rec = PaintHelper.a(grfx, scrollHelper.GetButtonBorderPen(), rec);
 				}
 			}
 			else if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
@@ -1192,12 +1192,12 @@ namespace Janus.Windows.ButtonBar
 			// other item passes the alpha from b(item) and its enabled state.
 			if (itemFocused && itemEnabled && focusedImageWithoutAlpha)
 			{
-				JNSN.a(grfx, item.Icon, image, imageToDraw);
+				PaintHelper.a(grfx, item.Icon, image, imageToDraw);
 			}
 			else
 			{
 				alpha = b(item);
-				JNSN.DrawImage(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
+				PaintHelper.DrawImage(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
 			}
 
 			if (drawItemName)

@@ -30,10 +30,10 @@ namespace Janus.Windows.ButtonBar
 
 		private IContainer components;
 		private Timer timer;
-		internal JNSP primaryHelper;
+		internal ScrollButton primaryHelper;
 		private ImageList internalImageList;
 		private TextBox editTextBox;
-		internal JNSP secondaryHelper;
+		internal ScrollButton secondaryHelper;
 		private ButtonBarLicenseProvider.aa license;
 		private bool initializing;
 		private ButtonBarLayoutCollection layouts;
@@ -52,7 +52,7 @@ namespace Janus.Windows.ButtonBar
 		private ButtonBarItem pressedItem;
 		internal ButtonBarItem hoverItem;
 		private ButtonBarItem dragItem;
-		private JNSG layoutHelper;
+		private DragImage layoutHelper;
 		private ButtonBarGroup mouseDownGroup;
 		private ButtonBarGroup dragGroup;
 		internal ButtonBarItem selectedItem;

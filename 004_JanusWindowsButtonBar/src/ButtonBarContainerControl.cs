@@ -105,7 +105,7 @@ namespace Janus.Windows.ButtonBar
             // a disposed control.
             if (this.ContainsFocus)
             {
-                JNSN.CleanFocusFlags(this.bar);
+                PaintHelper.CleanFocusFlags(this.bar);
             }
             if (disposing && components != null)
             {

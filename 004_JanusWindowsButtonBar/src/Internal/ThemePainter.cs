@@ -60,12 +60,12 @@ namespace Janus.Windows.ButtonBar.Internal
                 System.Drawing.Color highlight;
                 if (IsAppThemed())
                 {
-                    theme = JNSO.a(IntPtr.Zero, "AppearanceName");
-                    colorValue = JNSO.a(theme, 13);
+                    theme = NativeMethods.a(IntPtr.Zero, "AppearanceName");
+                    colorValue = NativeMethods.a(theme, 13);
                     highlight = System.Drawing.ColorTranslator.FromOle(colorValue);
                     // The handle is closed before the colour comparison so none of the return
                     // paths leaves it open.
-                    JNSO.a(ref theme);
+                    NativeMethods.a(ref theme);
                     theme = IntPtr.Zero;
                     // These three triples match the ones the constructor checks to pick the blue,
                     // olive and silver Office 2003 colours.
@@ -153,9 +153,9 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         private static bool IsAppThemed()
         {
-            int properties = JNSO.sk();
+            int properties = NativeMethods.sk();
             bool allowControls = ((properties & 1)) != 0;
-            return allowControls && JNSO.a();
+            return allowControls && NativeMethods.a();
         }
 
         /// <summary>
@@ -168,15 +168,15 @@ namespace Janus.Windows.ButtonBar.Internal
             this.leftArrowImage = leftImage;
             this.downArrowImage = downImage;
             this.upArrowImage = upImage;
-            IntPtr theme = JNSO.a(IntPtr.Zero, "button");
-            int colorValue = JNSO.a(theme, 15);
+            IntPtr theme = NativeMethods.a(IntPtr.Zero, "button");
+            int colorValue = NativeMethods.a(theme, 15);
             this.buttonFace = System.Drawing.ColorTranslator.FromOle(colorValue);
-            colorValue = JNSO.a(theme, 18);
+            colorValue = NativeMethods.a(theme, 18);
             this.buttonText = System.Drawing.ColorTranslator.FromOle(colorValue);
             // The out value overwrites colorValue, which is reused for the next read.
-            JNSO.a(theme, 1, 1, 3822, ref colorValue);
+            NativeMethods.a(theme, 1, 1, 3822, ref colorValue);
             this.borderHint = System.Drawing.ColorTranslator.FromOle(colorValue);
-            JNSO.a(theme, 1, 1, 3823, ref colorValue);
+            NativeMethods.a(theme, 1, 1, 3823, ref colorValue);
             this.accentHint = System.Drawing.ColorTranslator.FromOle(colorValue);
             this.lightColor = System.Drawing.SystemColors.ControlLightLight;
             this.darkColor = System.Drawing.SystemColors.ControlDark;
@@ -184,16 +184,16 @@ namespace Janus.Windows.ButtonBar.Internal
 
             // Highlight is read before the handle is closed because it selects the Office 2003
             // palette below.
-            int highlightValue = JNSO.a(theme, 13);
+            int highlightValue = NativeMethods.a(theme, 13);
             System.Drawing.Color highlight = System.Drawing.ColorTranslator.FromOle(highlightValue);
 
-            JNSO.a(ref theme);
+            NativeMethods.a(ref theme);
 
-            theme = JNSO.a(IntPtr.Zero, "BUTTON");
-            JNSO.a(theme, 9, 1, 3822, ref colorValue);
+            theme = NativeMethods.a(IntPtr.Zero, "BUTTON");
+            NativeMethods.a(theme, 9, 1, 3822, ref colorValue);
             this.buttonBorderHint = System.Drawing.ColorTranslator.FromOle(colorValue);
 
-            JNSO.a(ref theme);
+            NativeMethods.a(ref theme);
 
             if (highlight.R == 49 && highlight.G == 106 && highlight.B == 197)
             {
@@ -281,7 +281,7 @@ namespace Janus.Windows.ButtonBar.Internal
                 // Outside Office 2003, mostly light fading into the face colour at the start and
                 // nearly pure face colour at the end.
                 brush = new System.Drawing.Drawing2D.LinearGradientBrush(bounds,
-                 JNSN.a(this.lightColor, this.buttonFace, 0.75f), JNSN.a(this.buttonFace, this.borderHint, 0.95f), angle);
+                 PaintHelper.a(this.lightColor, this.buttonFace, 0.75f), PaintHelper.a(this.buttonFace, this.borderHint, 0.95f), angle);
             }
             return brush;
         }
@@ -314,7 +314,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.shadowPen == null)
             {
-                this.shadowPen = new Pen(JNSN.a(this.buttonFace, this.borderHint, 0.75f));
+                this.shadowPen = new Pen(PaintHelper.a(this.buttonFace, this.borderHint, 0.75f));
             }
             return this.shadowPen;
         }
@@ -332,7 +332,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.darkPen == null)
             {
-                this.darkPen = new Pen(JNSN.a(this.darkColor, this.buttonFace, 0.35f));
+                this.darkPen = new Pen(PaintHelper.a(this.darkColor, this.buttonFace, 0.35f));
             }
             return this.darkPen;
         }
@@ -341,7 +341,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.darkDarkPen == null)
             {
-                this.darkDarkPen = new Pen(JNSN.a(this.darkColor, this.buttonFace, 0.1f));
+                this.darkDarkPen = new Pen(PaintHelper.a(this.darkColor, this.buttonFace, 0.1f));
             }
             return this.darkDarkPen;
         }
@@ -383,10 +383,10 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         public void DrawScrollBarPart(System.Drawing.Graphics graphics, System.Drawing.Rectangle bounds, int part, int state)
         {
-            IntPtr theme = JNSO.a(IntPtr.Zero, "SCROLLBAR");
+            IntPtr theme = NativeMethods.a(IntPtr.Zero, "SCROLLBAR");
             IntPtr hdc = graphics.GetHdc();
-            JNSO.ac rect = JNSO.ac.a(bounds);
-            JNSO.a(theme, hdc, part, state, rect, rect);
+            NativeMethods.ac rect = NativeMethods.ac.a(bounds);
+            NativeMethods.a(theme, hdc, part, state, rect, rect);
             
             System.Security.Permissions.SecurityPermission permission = new System.Security.Permissions.SecurityPermission
                 (System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
@@ -400,7 +400,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Security.CodeAccessPermission.RevertAssert();
             }
-            JNSO.a(ref theme);
+            NativeMethods.a(ref theme);
         }
 
         /// <summary>
@@ -461,7 +461,7 @@ namespace Janus.Windows.ButtonBar.Internal
                     brush = null;
                     System.Drawing.Pen borderPen = new System.Drawing.Pen(this.office2003Border);
 
-                    JNSN.a(graphics, borderPen, bounds);
+                    PaintHelper.a(graphics, borderPen, bounds);
                     borderPen.Dispose();
                     borderPen = null;
                 }
@@ -625,7 +625,7 @@ namespace Janus.Windows.ButtonBar.Internal
                     // Starts one pixel above the bounds so the gradient is not flat on the top
                     // line; 90 degrees makes it vertical.
                     brush = new System.Drawing.Drawing2D.LinearGradientBrush(new System.Drawing.Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1)
-                    , JNSN.a(this.lightColor, this.accentHint, 0.5f), JNSN.a(System.Drawing.Color.Red, this.accentHint, 0.35f), 90);
+                    , PaintHelper.a(this.lightColor, this.accentHint, 0.5f), PaintHelper.a(System.Drawing.Color.Red, this.accentHint, 0.35f), 90);
                     System.Drawing.Pen hotPen = new System.Drawing.Pen(brush);
                     graphics.DrawLine(hotPen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
                     graphics.DrawLine(hotPen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
@@ -680,7 +680,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Drawing.Pen borderPen = new System.Drawing.Pen(this.office2003Border);
                 // Office 2003 borders are drawn per the borders flags with a temporary pen.
-                bounds = JNSN.a(graphics, borderPen, bounds, borders);
+                bounds = PaintHelper.a(graphics, borderPen, bounds, borders);
                 borderPen.Dispose();
                 borderPen = null;
             }

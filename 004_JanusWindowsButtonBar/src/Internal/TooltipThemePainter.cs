@@ -20,11 +20,11 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         public static bool DrawBackground(Graphics graphics, Rectangle bounds, bool hot, bool pressed, bool enabled, Point offset)
         {
-            IntPtr theme = JNSO.a(IntPtr.Zero, "tooltip");
+            IntPtr theme = NativeMethods.a(IntPtr.Zero, "tooltip");
 
 
 
-            int colorValue = JNSO.a(theme, 15);
+            int colorValue = NativeMethods.a(theme, 15);
             System.Drawing.ColorTranslator.FromOle(colorValue);
             if (theme == IntPtr.Zero)
             {
@@ -34,15 +34,15 @@ namespace Janus.Windows.ButtonBar.Internal
             
             // The clip must be read before GetHdc, since the Graphics cannot be used while its HDC
             // is held.
-            JNSO.ac clipRect = JNSO.ac.a(graphics.ClipBounds);
+            NativeMethods.ac clipRect = NativeMethods.ac.a(graphics.ClipBounds);
             IntPtr hdc = graphics.GetHdc();
 
 
-            IntPtr clipRegion = JNSO.a(clipRect.py, clipRect.b, clipRect.c, clipRect.d);
-            JNSO.c(hdc, clipRegion);
+            IntPtr clipRegion = NativeMethods.a(clipRect.py, clipRect.b, clipRect.c, clipRect.d);
+            NativeMethods.c(hdc, clipRegion);
   
             bounds.Offset(offset);
-            JNSO.ac rect = JNSO.ac.a(bounds);
+            NativeMethods.ac rect = NativeMethods.ac.a(bounds);
 
             // Disabled sets state 4, but pressed or hot then replace it: 6 for pressed and hot, 5
             // for pressed, 2 for hot.
@@ -64,13 +64,13 @@ namespace Janus.Windows.ButtonBar.Internal
                 state = 2;
             }
 
-            JNSO.a(theme, hdc, 1, state, rect, rect);
+            NativeMethods.a(theme, hdc, 1, state, rect, rect);
 
             // The clip is cleared on the HDC and the region freed before the HDC is returned to
             // Graphics.
-            JNSO.c(hdc, IntPtr.Zero);
+            NativeMethods.c(hdc, IntPtr.Zero);
 
-            JNSO.b(clipRegion);
+            NativeMethods.b(clipRegion);
 
             System.Security.Permissions.SecurityPermission permission = new System.Security.Permissions.SecurityPermission
                 (System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
@@ -83,7 +83,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Security.CodeAccessPermission.RevertAssert();
             }
-            JNSO.a(ref theme);
+            NativeMethods.a(ref theme);
             return true;
         }
     }

@@ -5,7 +5,7 @@ namespace Janus.Windows.ButtonBar.Internal
   using System.Security;
   using System.Security.Permissions;
 
-  internal partial class JNSG
+  internal partial class DragImage
   {
     internal ButtonBarItem dl;
     private Rectangle bounds;
@@ -15,7 +15,7 @@ namespace Janus.Windows.ButtonBar.Internal
     /// Draws an item's image directly on the screen while it is dragged, and keeps the pixels it
     /// covered so they can be put back.
     /// </summary>
-    internal JNSG(ButtonBarItem item, int width, int height)
+    internal DragImage(ButtonBarItem item, int width, int height)
     {
       a(item, width, height);
     }
@@ -40,7 +40,7 @@ namespace Janus.Windows.ButtonBar.Internal
       Graphics graphics = null;
       try
       {
-        screenDC = JNSO.a(JNSO.sl());
+        screenDC = NativeMethods.a(NativeMethods.sl());
         graphics = Graphics.FromHdc(screenDC);
         background = CaptureArea(screenDC, (int)location.X, (int)location.Y, bounds.Width, bounds.Height);
         graphics.DrawImageUnscaled(image, (int)location.X, (int)location.Y);
@@ -53,7 +53,7 @@ namespace Janus.Windows.ButtonBar.Internal
           graphics = null;
         }
         // The DC is released even when drawing fails, so it cannot leak.
-        JNSO.a(JNSO.sl(), screenDC);
+        NativeMethods.a(NativeMethods.sl(), screenDC);
       }
     }
     public Graphics a()
@@ -73,8 +73,8 @@ namespace Janus.Windows.ButtonBar.Internal
       {
         if (background != null)
         {
-          window = JNSO.sl();
-          screenDC = JNSO.a(window);
+          window = NativeMethods.sl();
+          screenDC = NativeMethods.a(window);
 
           graphics = System.Drawing.Graphics.FromHdc(screenDC);
           graphics.DrawImageUnscaled(background, bounds.X, bounds.Y);
@@ -87,7 +87,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
           graphics.Dispose();
         }
-        JNSO.a(window, screenDC);
+        NativeMethods.a(window, screenDC);
       }
     }
     private Bitmap CaptureArea(IntPtr sourceDC, int x, int y, int width, int height)
@@ -101,7 +101,7 @@ namespace Janus.Windows.ButtonBar.Internal
         graphics = Graphics.FromImage(bitmap);
         targetDC = graphics.GetHdc();
         // Copies the screen pixels into the bitmap. 0x00CC0020 is the raster operation SRCCOPY.
-        JNSO.a(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
+        NativeMethods.a(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
       }
       finally
       {

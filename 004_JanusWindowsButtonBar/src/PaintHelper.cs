@@ -11,9 +11,9 @@ namespace Janus.Windows.ButtonBar
 	/// designer call: colour blends and alpha brushes, inset borders, item and group images, the
 	/// drop and focus switches of a control, and the built-in images.
 	/// </summary>
-	internal class JNSN
+	internal class PaintHelper
 	{
-		private JNSN()
+		private PaintHelper()
 		{
 		}
 

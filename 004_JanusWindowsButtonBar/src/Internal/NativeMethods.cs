@@ -6,11 +6,11 @@ using System.Security;
 namespace Janus.Windows.ButtonBar.Internal
 {
 	/// <summary>
-	/// The window, device-context and theme calls that ThemePainter, TooltipThemePainter and JNSG
+	/// The window, device-context and theme calls that ThemePainter, TooltipThemePainter and DragImage
 	/// make, under the short names they call them by.
 	/// </summary>
 	[SuppressUnmanagedCodeSecurity()]
-	internal class JNSO
+	internal class NativeMethods
 	{
 		/// <summary>
 		/// A native RECT (left, top, right, bottom), passed to the theme API by reference.

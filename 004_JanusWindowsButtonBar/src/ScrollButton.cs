@@ -9,7 +9,7 @@ namespace Janus.Windows.ButtonBar
 	/// direction -1, down or right for 1, after the bar's orientation) while ButtonVisible is set,
 	/// and raises ScrollClick when it is clicked while enabled.
 	/// </summary>
-	internal class JNSP : Control
+	internal class ScrollButton : Control
 	{
 		private readonly ButtonBar owner;
 		private readonly int direction;
@@ -23,7 +23,7 @@ namespace Janus.Windows.ButtonBar
 
 		public event EventHandler ScrollClick;
 
-		internal JNSP(ButtonBar owner, int direction, ButtonBarOrientation orientation, GroupAppearance appearance, BorderStyle borderStyle, Color backColor, ImageList imageList)
+		internal ScrollButton(ButtonBar owner, int direction, ButtonBarOrientation orientation, GroupAppearance appearance, BorderStyle borderStyle, Color backColor, ImageList imageList)
 		{
 			this.owner = owner;
 			this.direction = direction;
