@@ -40,7 +40,7 @@ namespace Janus.Windows.ButtonBar.Internal
       Graphics graphics = null;
       try
       {
-        screenDC = NativeMethods.a(NativeMethods.sl());
+        screenDC = NativeMethods.GetDC(NativeMethods.GetDesktopWindow());
         graphics = Graphics.FromHdc(screenDC);
         background = CaptureArea(screenDC, (int)location.X, (int)location.Y, bounds.Width, bounds.Height);
         graphics.DrawImageUnscaled(image, (int)location.X, (int)location.Y);
@@ -53,7 +53,7 @@ namespace Janus.Windows.ButtonBar.Internal
           graphics = null;
         }
         // The DC is released even when drawing fails, so it cannot leak.
-        NativeMethods.a(NativeMethods.sl(), screenDC);
+        NativeMethods.ReleaseDC(NativeMethods.GetDesktopWindow(), screenDC);
       }
     }
     public Graphics a()
@@ -73,8 +73,8 @@ namespace Janus.Windows.ButtonBar.Internal
       {
         if (background != null)
         {
-          window = NativeMethods.sl();
-          screenDC = NativeMethods.a(window);
+          window = NativeMethods.GetDesktopWindow();
+          screenDC = NativeMethods.GetDC(window);
 
           graphics = System.Drawing.Graphics.FromHdc(screenDC);
           graphics.DrawImageUnscaled(background, bounds.X, bounds.Y);
@@ -87,7 +87,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
           graphics.Dispose();
         }
-        NativeMethods.a(window, screenDC);
+        NativeMethods.ReleaseDC(window, screenDC);
       }
     }
     private Bitmap CaptureArea(IntPtr sourceDC, int x, int y, int width, int height)
@@ -101,7 +101,7 @@ namespace Janus.Windows.ButtonBar.Internal
         graphics = Graphics.FromImage(bitmap);
         targetDC = graphics.GetHdc();
         // Copies the screen pixels into the bitmap. 0x00CC0020 is the raster operation SRCCOPY.
-        NativeMethods.a(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
+        NativeMethods.BitBlt(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
       }
       finally
       {

@@ -60,12 +60,12 @@ namespace Janus.Windows.ButtonBar.Internal
                 System.Drawing.Color highlight;
                 if (IsAppThemed())
                 {
-                    theme = NativeMethods.a(IntPtr.Zero, "AppearanceName");
-                    colorValue = NativeMethods.a(theme, 13);
+                    theme = NativeMethods.OpenThemeData(IntPtr.Zero, "AppearanceName");
+                    colorValue = NativeMethods.GetThemeSysColor(theme, 13);
                     highlight = System.Drawing.ColorTranslator.FromOle(colorValue);
                     // The handle is closed before the colour comparison so none of the return
                     // paths leaves it open.
-                    NativeMethods.a(ref theme);
+                    NativeMethods.CloseThemeData(ref theme);
                     theme = IntPtr.Zero;
                     // These three triples match the ones the constructor checks to pick the blue,
                     // olive and silver Office 2003 colours.
@@ -153,9 +153,9 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         private static bool IsAppThemed()
         {
-            int properties = NativeMethods.sk();
+            int properties = NativeMethods.GetThemeAppProperties();
             bool allowControls = ((properties & 1)) != 0;
-            return allowControls && NativeMethods.a();
+            return allowControls && NativeMethods.IsThemeActive();
         }
 
         /// <summary>
@@ -168,15 +168,15 @@ namespace Janus.Windows.ButtonBar.Internal
             this.leftArrowImage = leftImage;
             this.downArrowImage = downImage;
             this.upArrowImage = upImage;
-            IntPtr theme = NativeMethods.a(IntPtr.Zero, "button");
-            int colorValue = NativeMethods.a(theme, 15);
+            IntPtr theme = NativeMethods.OpenThemeData(IntPtr.Zero, "button");
+            int colorValue = NativeMethods.GetThemeSysColor(theme, 15);
             this.buttonFace = System.Drawing.ColorTranslator.FromOle(colorValue);
-            colorValue = NativeMethods.a(theme, 18);
+            colorValue = NativeMethods.GetThemeSysColor(theme, 18);
             this.buttonText = System.Drawing.ColorTranslator.FromOle(colorValue);
             // The out value overwrites colorValue, which is reused for the next read.
-            NativeMethods.a(theme, 1, 1, 3822, ref colorValue);
+            NativeMethods.GetThemeColor(theme, 1, 1, 3822, ref colorValue);
             this.borderHint = System.Drawing.ColorTranslator.FromOle(colorValue);
-            NativeMethods.a(theme, 1, 1, 3823, ref colorValue);
+            NativeMethods.GetThemeColor(theme, 1, 1, 3823, ref colorValue);
             this.accentHint = System.Drawing.ColorTranslator.FromOle(colorValue);
             this.lightColor = System.Drawing.SystemColors.ControlLightLight;
             this.darkColor = System.Drawing.SystemColors.ControlDark;
@@ -184,16 +184,16 @@ namespace Janus.Windows.ButtonBar.Internal
 
             // Highlight is read before the handle is closed because it selects the Office 2003
             // palette below.
-            int highlightValue = NativeMethods.a(theme, 13);
+            int highlightValue = NativeMethods.GetThemeSysColor(theme, 13);
             System.Drawing.Color highlight = System.Drawing.ColorTranslator.FromOle(highlightValue);
 
-            NativeMethods.a(ref theme);
+            NativeMethods.CloseThemeData(ref theme);
 
-            theme = NativeMethods.a(IntPtr.Zero, "BUTTON");
-            NativeMethods.a(theme, 9, 1, 3822, ref colorValue);
+            theme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
+            NativeMethods.GetThemeColor(theme, 9, 1, 3822, ref colorValue);
             this.buttonBorderHint = System.Drawing.ColorTranslator.FromOle(colorValue);
 
-            NativeMethods.a(ref theme);
+            NativeMethods.CloseThemeData(ref theme);
 
             if (highlight.R == 49 && highlight.G == 106 && highlight.B == 197)
             {
@@ -383,10 +383,10 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         public void DrawScrollBarPart(System.Drawing.Graphics graphics, System.Drawing.Rectangle bounds, int part, int state)
         {
-            IntPtr theme = NativeMethods.a(IntPtr.Zero, "SCROLLBAR");
+            IntPtr theme = NativeMethods.OpenThemeData(IntPtr.Zero, "SCROLLBAR");
             IntPtr hdc = graphics.GetHdc();
-            NativeMethods.ac rect = NativeMethods.ac.a(bounds);
-            NativeMethods.a(theme, hdc, part, state, rect, rect);
+            NativeMethods.RECT rect = NativeMethods.RECT.FromRectangle(bounds);
+            NativeMethods.DrawThemeBackground(theme, hdc, part, state, rect, rect);
             
             System.Security.Permissions.SecurityPermission permission = new System.Security.Permissions.SecurityPermission
                 (System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
@@ -400,7 +400,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Security.CodeAccessPermission.RevertAssert();
             }
-            NativeMethods.a(ref theme);
+            NativeMethods.CloseThemeData(ref theme);
         }
 
         /// <summary>

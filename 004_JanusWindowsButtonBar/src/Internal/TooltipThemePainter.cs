@@ -20,11 +20,11 @@ namespace Janus.Windows.ButtonBar.Internal
         /// </summary>
         public static bool DrawBackground(Graphics graphics, Rectangle bounds, bool hot, bool pressed, bool enabled, Point offset)
         {
-            IntPtr theme = NativeMethods.a(IntPtr.Zero, "tooltip");
+            IntPtr theme = NativeMethods.OpenThemeData(IntPtr.Zero, "tooltip");
 
 
 
-            int colorValue = NativeMethods.a(theme, 15);
+            int colorValue = NativeMethods.GetThemeSysColor(theme, 15);
             System.Drawing.ColorTranslator.FromOle(colorValue);
             if (theme == IntPtr.Zero)
             {
@@ -34,15 +34,15 @@ namespace Janus.Windows.ButtonBar.Internal
             
             // The clip must be read before GetHdc, since the Graphics cannot be used while its HDC
             // is held.
-            NativeMethods.ac clipRect = NativeMethods.ac.a(graphics.ClipBounds);
+            NativeMethods.RECT clipRect = NativeMethods.RECT.FromRectangle(graphics.ClipBounds);
             IntPtr hdc = graphics.GetHdc();
 
 
-            IntPtr clipRegion = NativeMethods.a(clipRect.py, clipRect.b, clipRect.c, clipRect.d);
-            NativeMethods.c(hdc, clipRegion);
+            IntPtr clipRegion = NativeMethods.CreateRectRgn(clipRect.left, clipRect.top, clipRect.right, clipRect.bottom);
+            NativeMethods.SelectClipRgn(hdc, clipRegion);
   
             bounds.Offset(offset);
-            NativeMethods.ac rect = NativeMethods.ac.a(bounds);
+            NativeMethods.RECT rect = NativeMethods.RECT.FromRectangle(bounds);
 
             // Disabled sets state 4, but pressed or hot then replace it: 6 for pressed and hot, 5
             // for pressed, 2 for hot.
@@ -64,13 +64,13 @@ namespace Janus.Windows.ButtonBar.Internal
                 state = 2;
             }
 
-            NativeMethods.a(theme, hdc, 1, state, rect, rect);
+            NativeMethods.DrawThemeBackground(theme, hdc, 1, state, rect, rect);
 
             // The clip is cleared on the HDC and the region freed before the HDC is returned to
             // Graphics.
-            NativeMethods.c(hdc, IntPtr.Zero);
+            NativeMethods.SelectClipRgn(hdc, IntPtr.Zero);
 
-            NativeMethods.b(clipRegion);
+            NativeMethods.DeleteObject(clipRegion);
 
             System.Security.Permissions.SecurityPermission permission = new System.Security.Permissions.SecurityPermission
                 (System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode);
@@ -83,7 +83,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Security.CodeAccessPermission.RevertAssert();
             }
-            NativeMethods.a(ref theme);
+            NativeMethods.CloseThemeData(ref theme);
             return true;
         }
     }
