@@ -203,7 +203,7 @@ namespace Janus.Windows.ButtonBar
             if (imageEnabled && drawHot)
             {
                 imageRect.Offset(1, 1);
-                PaintHelper.a(graphics, item.Icon, image, imageRect);
+                PaintHelper.DrawImage(graphics, item.Icon, image, imageRect);
             }
             else if (this.largeImageList != null)
             {

@@ -560,10 +560,10 @@ namespace Janus.Windows.ButtonBar
 						// drag and restored afterwards, and t() clears the drag feedback in
 						// between.
 						bool allowDrop = AllowDrop;
-						PaintHelper.a(this, true);
+						PaintHelper.SetAllowDrop(this, true);
 						DoDragDrop(dragItem, DragDropEffects.All);
 						t();
-						PaintHelper.a(this, allowDrop);
+						PaintHelper.SetAllowDrop(this, allowDrop);
 						mouseDownPoint = Point.Empty;
 						dragPending = false;
 						return;
@@ -571,10 +571,10 @@ namespace Janus.Windows.ButtonBar
 					if (dragGroup != null && allowDragGroups)
 					{
 						bool allowDrop = AllowDrop;
-						PaintHelper.a(this, true);
+						PaintHelper.SetAllowDrop(this, true);
 						DoDragDrop(dragGroup, DragDropEffects.All);
 						t();
-						PaintHelper.a(this, allowDrop);
+						PaintHelper.SetAllowDrop(this, allowDrop);
 						mouseDownPoint = Point.Empty;
 						dragPending = false;
 					}
@@ -685,7 +685,7 @@ namespace Janus.Windows.ButtonBar
 			editTextBox.SelectionStart = item.Text.Length;
 			editTextBox.ScrollToCaret();
 			Controls.Add(editTextBox);
-			PaintHelper.a(editTextBox);
+			PaintHelper.SetFocus(editTextBox);
 		}
 
 		public void RenameGroup(ButtonBarGroup group)
@@ -703,7 +703,7 @@ namespace Janus.Windows.ButtonBar
 			editTextBox.SelectionStart = group.Text.Length;
 			editTextBox.ScrollToCaret();
 			Controls.Add(editTextBox);
-			PaintHelper.a(editTextBox);
+			PaintHelper.SetFocus(editTextBox);
 		}
 
 		protected override void OnLeave(EventArgs e)
@@ -839,7 +839,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnMouseDown(MouseEventArgs e)
 		{
 			base.OnMouseDown(e);
-			PaintHelper.a(this);
+			PaintHelper.SetFocus(this);
 			u();
 			mouseDownPoint = System.Windows.Forms.Cursor.Position;
 			if (e.Button == MouseButtons.Left)

@@ -863,13 +863,13 @@ namespace Janus.Windows.ButtonBar
 				if (c(ThemedArea.Border) == VisualStyle.Office2003)
 				{
 					Pen linePen = new Pen(scrollHelper.office2003Border);
-					rec = PaintHelper.a(grfx, linePen, rec);
+					rec = PaintHelper.DrawBorder(grfx, linePen, rec);
 					linePen.Dispose();
 					linePen = null;
 				}
 				else
 				{
-					rec = PaintHelper.a(grfx, scrollHelper.GetButtonBorderPen(), rec);
+					rec = PaintHelper.DrawBorder(grfx, scrollHelper.GetButtonBorderPen(), rec);
 				}
 			}
 			else if (BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
@@ -1192,7 +1192,7 @@ namespace Janus.Windows.ButtonBar
 			// other item passes the alpha from b(item) and its enabled state.
 			if (itemFocused && itemEnabled && focusedImageWithoutAlpha)
 			{
-				PaintHelper.a(grfx, item.Icon, image, imageToDraw);
+				PaintHelper.DrawImage(grfx, item.Icon, image, imageToDraw);
 			}
 			else
 			{

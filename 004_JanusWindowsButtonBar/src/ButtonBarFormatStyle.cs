@@ -1437,8 +1437,8 @@ namespace Janus.Windows.ButtonBar
 						case ButtonBarStyle.Office2003:
 							// The third argument gives the mix between the two colours, and these
 							// steps produce the hot background from system colours.
-							Color color1 = PaintHelper.a(SystemColors.Control, SystemColors.Highlight, 0.1f);
-							Color color2 = PaintHelper.a(color1, SystemColors.Window, 0.33f);
+							Color color1 = PaintHelper.BlendColors(SystemColors.Control, SystemColors.Highlight, 0.1f);
+							Color color2 = PaintHelper.BlendColors(color1, SystemColors.Window, 0.33f);
 
 							// Average of the three channels scaled to 0..1. For example,
 							// (240,240,240) gives 0.941, which takes the branch below with factor
@@ -1449,7 +1449,7 @@ namespace Janus.Windows.ButtonBar
 								// Only light results reach here, so factor is at least 0.40 and 1
 								// - factor is at most 0.60.
 								float factor = brightness - 0.45f;
-								this.defaultBackColor = PaintHelper.a(PaintHelper.a(color1, Color.Black, 1 - factor), SystemColors.Window, 0.33f);
+								this.defaultBackColor = PaintHelper.BlendColors(PaintHelper.BlendColors(color1, Color.Black, 1 - factor), SystemColors.Window, 0.33f);
 							}
 							else
 							{
@@ -1468,11 +1468,11 @@ namespace Janus.Windows.ButtonBar
 						case ButtonBarStyle.Office2003:
 							// The selected background is derived from system colours, so it
 							// follows the current Windows colour scheme.
-							this.defaultBackColor = PaintHelper.a(PaintHelper.a(SystemColors.Control, SystemColors.Highlight, 0.8f), SystemColors.Window, 0.53f);
+							this.defaultBackColor = PaintHelper.BlendColors(PaintHelper.BlendColors(SystemColors.Control, SystemColors.Highlight, 0.8f), SystemColors.Window, 0.53f);
 							defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
 							break;
 						case ButtonBarStyle.VisualStudio:
-							this.defaultBackColor = PaintHelper.a(SystemColors.Control, SystemColors.Window, 0.53f);
+							this.defaultBackColor = PaintHelper.BlendColors(SystemColors.Control, SystemColors.Window, 0.53f);
 							defaultBackgroundGradientMode = BackgroundGradientMode.Solid;
 							break;
 					}

@@ -20,7 +20,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Mixes color1 by ratio with color2 by (1 - ratio); an empty colour gives the other one.
 		/// </summary>
-		internal static Color a(Color color1, Color color2, float ratio)
+		internal static Color BlendColors(Color color1, Color color2, float ratio)
 		{
 			if (color1 == Color.Empty)
 				return color2;
@@ -48,16 +48,16 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Draws a one-pixel border just inside bounds and returns the area inside it.
 		/// </summary>
-		internal static Rectangle a(Graphics graphics, Pen pen, Rectangle bounds)
+		internal static Rectangle DrawBorder(Graphics graphics, Pen pen, Rectangle bounds)
 		{
-			return a(graphics, pen, bounds, BorderFlags.All);
+			return DrawBorder(graphics, pen, bounds, BorderFlags.All);
 		}
 
 		/// <summary>
 		/// Draws the sides of a one-pixel border inside bounds that borders names and returns the
 		/// area inside them.
 		/// </summary>
-		internal static Rectangle a(Graphics graphics, Pen pen, Rectangle bounds, BorderFlags borders)
+		internal static Rectangle DrawBorder(Graphics graphics, Pen pen, Rectangle bounds, BorderFlags borders)
 		{
 			if (bounds.Width <= 0 || bounds.Height <= 0)
 				return bounds;
@@ -90,7 +90,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Draws an item's or group's picture into bounds: its icon if it has one, else its image.
 		/// </summary>
-		internal static void a(Graphics graphics, Icon icon, Image image, Rectangle bounds)
+		internal static void DrawImage(Graphics graphics, Icon icon, Image image, Rectangle bounds)
 		{
 			if (icon != null)
 				graphics.DrawIcon(icon, bounds);
@@ -141,7 +141,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Turns drop on or off for a control (the bar while it drags one of its own items).
 		/// </summary>
-		internal static void a(Control control, bool allowDrop)
+		internal static void SetAllowDrop(Control control, bool allowDrop)
 		{
 			control.AllowDrop = allowDrop;
 		}
@@ -149,7 +149,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Gives the control the keyboard focus where it can take it.
 		/// </summary>
-		internal static void a(Control control)
+		internal static void SetFocus(Control control)
 		{
 			if (control.CanFocus)
 				control.Focus();

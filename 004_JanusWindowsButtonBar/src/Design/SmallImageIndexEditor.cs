@@ -170,7 +170,7 @@ namespace Janus.Windows.ButtonBar.Design
 			// Preview box is 18 pixels wide with a 1-pixel margin. The text starts just to the
 			// right of it.
 			Rectangle emptyBox= new Rectangle(r.Left + 1, r.Top + 1, 18, r.Height - 2);
-			emptyBox = PaintHelper.a(g, SystemPens.WindowFrame, emptyBox);
+			emptyBox = PaintHelper.DrawBorder(g, SystemPens.WindowFrame, emptyBox);
 			g.FillRectangle(SystemBrushes.Window, emptyBox);
 
 			string s = "";

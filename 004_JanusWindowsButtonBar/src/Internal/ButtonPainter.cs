@@ -62,7 +62,7 @@ namespace Janus.Windows.ButtonBar.Internal
 			if (paintWhite)
 				graphics.FillRectangle(SystemBrushes.Window, bounds);
 			else if (pressed)
-				using (Brush brush = new SolidBrush(PaintHelper.a(BackColor, SystemColors.Window, 0.5f)))
+				using (Brush brush = new SolidBrush(PaintHelper.BlendColors(BackColor, SystemColors.Window, 0.5f)))
 					graphics.FillRectangle(brush, bounds);
 			else
 				Fill(graphics, bounds, style);
@@ -77,7 +77,7 @@ namespace Janus.Windows.ButtonBar.Internal
 		{
 			if (bounds.Width <= 0 || bounds.Height <= 0 || !(hot || selected))
 				return;
-			Color face = selected ? PaintHelper.a(SelectedColor, BackColor, hot ? 0.5f : 0.3f) : PaintHelper.a(SelectedColor, BackColor, 0.15f);
+			Color face = selected ? PaintHelper.BlendColors(SelectedColor, BackColor, hot ? 0.5f : 0.3f) : PaintHelper.BlendColors(SelectedColor, BackColor, 0.15f);
 			using (Brush brush = new SolidBrush(face))
 				graphics.FillRectangle(brush, bounds);
 			DrawEdges(graphics, bounds, BorderFlags.All, appearance, selected);
@@ -92,11 +92,11 @@ namespace Janus.Windows.ButtonBar.Internal
 			if (bounds.Width <= 0 || bounds.Height <= 0 || !enabled || !(hot || selected))
 				return;
 			Color from = start.IsEmpty ? SystemColors.Window : start;
-			Color to = selected ? PaintHelper.a(SelectedColor, BackColor, 0.4f) : PaintHelper.a(SelectedColor, BackColor, 0.2f);
+			Color to = selected ? PaintHelper.BlendColors(SelectedColor, BackColor, 0.4f) : PaintHelper.BlendColors(SelectedColor, BackColor, 0.2f);
 			using (Brush brush = new LinearGradientBrush(bounds, from, to, angle))
 				graphics.FillRectangle(brush, bounds);
 			using (Pen pen = new Pen(SelectedColor))
-				PaintHelper.a(graphics, pen, bounds);
+				PaintHelper.DrawBorder(graphics, pen, bounds);
 		}
 
 		/// <summary>
@@ -110,7 +110,7 @@ namespace Janus.Windows.ButtonBar.Internal
 			{
 				case BorderStyle.Flat:
 					using (Pen pen = new Pen(SelectedColor))
-						return PaintHelper.a(graphics, pen, bounds);
+						return PaintHelper.DrawBorder(graphics, pen, bounds);
 				case BorderStyle.Standard:
 					System.Windows.Forms.ControlPaint.DrawBorder3D(graphics, bounds, System.Windows.Forms.Border3DStyle.Sunken);
 					return Rectangle.Inflate(bounds, -2, -2);
@@ -143,14 +143,14 @@ namespace Janus.Windows.ButtonBar.Internal
 				Color light = sunken ? SystemColors.ControlDark : SystemColors.ControlLightLight;
 				Color dark = sunken ? SystemColors.ControlLightLight : SystemColors.ControlDark;
 				using (Pen lightPen = new Pen(light))
-					PaintHelper.a(graphics, lightPen, bounds, borders & (BorderFlags.Left | BorderFlags.Top));
+					PaintHelper.DrawBorder(graphics, lightPen, bounds, borders & (BorderFlags.Left | BorderFlags.Top));
 				using (Pen darkPen = new Pen(dark))
-					PaintHelper.a(graphics, darkPen, bounds, borders & (BorderFlags.Right | BorderFlags.Bottom));
+					PaintHelper.DrawBorder(graphics, darkPen, bounds, borders & (BorderFlags.Right | BorderFlags.Bottom));
 			}
 			else
 			{
 				using (Pen pen = new Pen(BorderColor))
-					PaintHelper.a(graphics, pen, bounds, borders);
+					PaintHelper.DrawBorder(graphics, pen, bounds, borders);
 			}
 		}
 	}

@@ -281,7 +281,7 @@ namespace Janus.Windows.ButtonBar.Internal
                 // Outside Office 2003, mostly light fading into the face colour at the start and
                 // nearly pure face colour at the end.
                 brush = new System.Drawing.Drawing2D.LinearGradientBrush(bounds,
-                 PaintHelper.a(this.lightColor, this.buttonFace, 0.75f), PaintHelper.a(this.buttonFace, this.borderHint, 0.95f), angle);
+                 PaintHelper.BlendColors(this.lightColor, this.buttonFace, 0.75f), PaintHelper.BlendColors(this.buttonFace, this.borderHint, 0.95f), angle);
             }
             return brush;
         }
@@ -314,7 +314,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.shadowPen == null)
             {
-                this.shadowPen = new Pen(PaintHelper.a(this.buttonFace, this.borderHint, 0.75f));
+                this.shadowPen = new Pen(PaintHelper.BlendColors(this.buttonFace, this.borderHint, 0.75f));
             }
             return this.shadowPen;
         }
@@ -332,7 +332,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.darkPen == null)
             {
-                this.darkPen = new Pen(PaintHelper.a(this.darkColor, this.buttonFace, 0.35f));
+                this.darkPen = new Pen(PaintHelper.BlendColors(this.darkColor, this.buttonFace, 0.35f));
             }
             return this.darkPen;
         }
@@ -341,7 +341,7 @@ namespace Janus.Windows.ButtonBar.Internal
         {
             if (this.darkDarkPen == null)
             {
-                this.darkDarkPen = new Pen(PaintHelper.a(this.darkColor, this.buttonFace, 0.1f));
+                this.darkDarkPen = new Pen(PaintHelper.BlendColors(this.darkColor, this.buttonFace, 0.1f));
             }
             return this.darkDarkPen;
         }
@@ -461,7 +461,7 @@ namespace Janus.Windows.ButtonBar.Internal
                     brush = null;
                     System.Drawing.Pen borderPen = new System.Drawing.Pen(this.office2003Border);
 
-                    PaintHelper.a(graphics, borderPen, bounds);
+                    PaintHelper.DrawBorder(graphics, borderPen, bounds);
                     borderPen.Dispose();
                     borderPen = null;
                 }
@@ -625,7 +625,7 @@ namespace Janus.Windows.ButtonBar.Internal
                     // Starts one pixel above the bounds so the gradient is not flat on the top
                     // line; 90 degrees makes it vertical.
                     brush = new System.Drawing.Drawing2D.LinearGradientBrush(new System.Drawing.Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1)
-                    , PaintHelper.a(this.lightColor, this.accentHint, 0.5f), PaintHelper.a(System.Drawing.Color.Red, this.accentHint, 0.35f), 90);
+                    , PaintHelper.BlendColors(this.lightColor, this.accentHint, 0.5f), PaintHelper.BlendColors(System.Drawing.Color.Red, this.accentHint, 0.35f), 90);
                     System.Drawing.Pen hotPen = new System.Drawing.Pen(brush);
                     graphics.DrawLine(hotPen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
                     graphics.DrawLine(hotPen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
@@ -680,7 +680,7 @@ namespace Janus.Windows.ButtonBar.Internal
             {
                 System.Drawing.Pen borderPen = new System.Drawing.Pen(this.office2003Border);
                 // Office 2003 borders are drawn per the borders flags with a temporary pen.
-                bounds = PaintHelper.a(graphics, borderPen, bounds, borders);
+                bounds = PaintHelper.DrawBorder(graphics, borderPen, bounds, borders);
                 borderPen.Dispose();
                 borderPen = null;
             }
