@@ -321,7 +321,7 @@ namespace Janus.Windows.ButtonBar
                             bf = bf | BorderFlags.Left;
                         }
 
-                        primaryHelper.qq = bf;
+                        primaryHelper.borders = bf;
 
                         bf = BorderFlags.Top;
                         if (BorderStyleInternal != BorderStyle.Flat)
@@ -354,18 +354,18 @@ namespace Janus.Windows.ButtonBar
                             }
                         }
 
-                        secondaryHelper.qq = bf;
+                        secondaryHelper.borders = bf;
                     }
                     else
                     {
-                        secondaryHelper.qq = BorderFlags.All;
-                        primaryHelper.qq = BorderFlags.All;
+                        secondaryHelper.borders = BorderFlags.All;
+                        primaryHelper.borders = BorderFlags.All;
                     }
                 }
                 else 
                 {
-                    secondaryHelper.qq = BorderFlags.All;
-                    primaryHelper.qq = BorderFlags.All;
+                    secondaryHelper.borders = BorderFlags.All;
+                    primaryHelper.borders = BorderFlags.All;
                 }
 			}
             else
@@ -392,7 +392,7 @@ namespace Janus.Windows.ButtonBar
 
 						bf = bf | BorderFlags.Bottom;
 
-						primaryHelper.qq = bf;
+						primaryHelper.borders = bf;
 
 						bf = BorderFlags.Left;
 						if (BorderStyleInternal != BorderStyle.Flat)
@@ -412,18 +412,18 @@ namespace Janus.Windows.ButtonBar
 
 						bf = bf | BorderFlags.Bottom;
 
-						secondaryHelper.qq = bf;
+						secondaryHelper.borders = bf;
 					}
 					else
 					{
-						secondaryHelper.qq = BorderFlags.All;
-						primaryHelper.qq = BorderFlags.All;
+						secondaryHelper.borders = BorderFlags.All;
+						primaryHelper.borders = BorderFlags.All;
 					}
 				}
 				else
 				{
-					secondaryHelper.qq = BorderFlags.All;
-					primaryHelper.qq = BorderFlags.All;
+					secondaryHelper.borders = BorderFlags.All;
+					primaryHelper.borders = BorderFlags.All;
 				}
 			}
 		}

@@ -956,12 +956,12 @@ namespace Janus.Windows.ButtonBar
 					if (Object.ReferenceEquals(item, pressedItem))
 					{
 						ItemEventArgs itemArgs = new ItemEventArgs(item);
-						if (layoutHelper != null)
+						if (dragImage != null)
 						{
-							// Any pending layoutHelper is finished before the selection changes.
-							layoutHelper.qz();
-							layoutHelper.b();
-							layoutHelper = null;
+							// Any pending dragImage is finished before the selection changes.
+							dragImage.RestoreBackground();
+							dragImage.FreeBitmaps();
+							dragImage = null;
 						}
 						SelectedItem = item;
 						pressedItem = null;

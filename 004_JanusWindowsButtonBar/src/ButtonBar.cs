@@ -52,7 +52,7 @@ namespace Janus.Windows.ButtonBar
 		private ButtonBarItem pressedItem;
 		internal ButtonBarItem hoverItem;
 		private ButtonBarItem dragItem;
-		private DragImage layoutHelper;
+		private DragImage dragImage;
 		private ButtonBarGroup mouseDownGroup;
 		private ButtonBarGroup dragGroup;
 		internal ButtonBarItem selectedItem;

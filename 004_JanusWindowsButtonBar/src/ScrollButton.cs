@@ -19,7 +19,7 @@ namespace Janus.Windows.ButtonBar
 		private bool buttonVisible;
 		private bool pressed;
 		private Color borderColor = SystemColors.ControlDark;
-		internal BorderFlags qq = BorderFlags.All;
+		internal BorderFlags borders = BorderFlags.All;
 
 		public event EventHandler ScrollClick;
 
@@ -126,10 +126,10 @@ namespace Janus.Windows.ButtonBar
 					e.Graphics.FillRectangle(b, r);
 			using (Pen pen = new Pen(borderColor))
 			{
-				if ((qq & BorderFlags.Left) != 0) e.Graphics.DrawLine(pen, r.Left, r.Top, r.Left, r.Bottom - 1);
-				if ((qq & BorderFlags.Top) != 0) e.Graphics.DrawLine(pen, r.Left, r.Top, r.Right - 1, r.Top);
-				if ((qq & BorderFlags.Right) != 0) e.Graphics.DrawLine(pen, r.Right - 1, r.Top, r.Right - 1, r.Bottom - 1);
-				if ((qq & BorderFlags.Bottom) != 0) e.Graphics.DrawLine(pen, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1);
+				if ((borders & BorderFlags.Left) != 0) e.Graphics.DrawLine(pen, r.Left, r.Top, r.Left, r.Bottom - 1);
+				if ((borders & BorderFlags.Top) != 0) e.Graphics.DrawLine(pen, r.Left, r.Top, r.Right - 1, r.Top);
+				if ((borders & BorderFlags.Right) != 0) e.Graphics.DrawLine(pen, r.Right - 1, r.Top, r.Right - 1, r.Bottom - 1);
+				if ((borders & BorderFlags.Bottom) != 0) e.Graphics.DrawLine(pen, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1);
 			}
 			if (!buttonVisible)
 				return;

@@ -7,7 +7,7 @@ namespace Janus.Windows.ButtonBar.Internal
 
   internal partial class DragImage
   {
-    internal ButtonBarItem dl;
+    internal ButtonBarItem item;
     private Rectangle bounds;
     private Bitmap image;
     private Bitmap background;
@@ -17,15 +17,15 @@ namespace Janus.Windows.ButtonBar.Internal
     /// </summary>
     internal DragImage(ButtonBarItem item, int width, int height)
     {
-      a(item, width, height);
+      SetItem(item, width, height);
     }
     /// <summary>
     /// Takes the dragged item and an empty image of the given size for the caller to draw it
-    /// into (through a()); nothing is on the screen yet.
+    /// into (through GetGraphics()); nothing is on the screen yet.
     /// </summary>
-    internal void a(ButtonBarItem item, int width, int height)
+    internal void SetItem(ButtonBarItem item, int width, int height)
     {
-      this.dl = item;
+      this.item = item;
       this.bounds = new Rectangle(0, 0, width, height);
       this.image = new Bitmap(Math.Max(1, width), Math.Max(1, height));
     }
@@ -33,7 +33,7 @@ namespace Janus.Windows.ButtonBar.Internal
     /// Grabs the screen area first, then draws over it. Reversing these steps would capture the
     /// image itself as the background.
     /// </summary>
-    internal void a(Point location)
+    internal void Show(Point location)
     {
       this.bounds.Location = location;
       IntPtr screenDC = IntPtr.Zero;
@@ -56,7 +56,7 @@ namespace Janus.Windows.ButtonBar.Internal
         NativeMethods.ReleaseDC(NativeMethods.GetDesktopWindow(), screenDC);
       }
     }
-    public Graphics a()
+    public Graphics GetGraphics()
     {
       return Graphics.FromImage(this.image);
     }
@@ -64,7 +64,7 @@ namespace Janus.Windows.ButtonBar.Internal
     /// Restores the saved background at the last drawn bounds. It does nothing if no image has been
     /// drawn yet.
     /// </summary>
-    public void qz()
+    public void RestoreBackground()
     {
       IntPtr screenDC = IntPtr.Zero;
       IntPtr window = IntPtr.Zero;
@@ -128,7 +128,7 @@ namespace Janus.Windows.ButtonBar.Internal
     /// <summary>
     /// Frees both bitmaps. After this call, drawing again needs a new image.
     /// </summary>
-    public void b()
+    public void FreeBitmaps()
     {
       if (this.image != null)
       {
