@@ -27,13 +27,13 @@ namespace Janus.Windows.ButtonBar
 
 				hori = false;
 				if (this.orientation == ButtonBarOrientation.Horizontal) hori = true;
-				iterItem = i( this.activeGroup );
+				iterItem = GetLastVisibleItem( this.activeGroup );
 				// Returns before any item moves. iterItem has been looked up but not used.
 				if( this.firstVisibleItem == null )
 				{
 					return;
 				}
-				pimItem = b( this.firstVisibleItem.Index );
+				pimItem = GetNextVisibleItem( this.firstVisibleItem.Index );
 
 				if( this.activeGroup.View == ButtonBarView.SmallIcons )
 				{
@@ -57,7 +57,7 @@ namespace Janus.Windows.ButtonBar
 						}
 						else
 						{
-							this.firstVisibleItem = a( this.clientArea.Left + 1, this.clientArea.Top + 1 );
+							this.firstVisibleItem = GetItemAt( this.clientArea.Left + 1, this.clientArea.Top + 1 );
 						}
 					}
 
@@ -339,7 +339,7 @@ namespace Janus.Windows.ButtonBar
 			Font ft1 = null;
 			if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 			{
-				this.firstVisibleItem = h(this.activeGroup);
+				this.firstVisibleItem = GetFirstVisibleItem(this.activeGroup);
 				maxX = this.clientArea.Left;
 			}
 			else
@@ -563,7 +563,7 @@ namespace Janus.Windows.ButtonBar
 
 			if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 			{
-				this.firstVisibleItem = h(this.activeGroup);
+				this.firstVisibleItem = GetFirstVisibleItem(this.activeGroup);
 			}
 
 			int wid, hei;
@@ -780,7 +780,7 @@ namespace Janus.Windows.ButtonBar
 				// Layout starts at firstVisibleItem's top when firstVisibleItem is visible, else at clientArea.Top.
 				if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 				{
-					this.firstVisibleItem = h(this.activeGroup);
+					this.firstVisibleItem = GetFirstVisibleItem(this.activeGroup);
 					maxX = this.clientArea.Top;
 				}
 				else

@@ -57,7 +57,7 @@ namespace Janus.Windows.ButtonBar
             txtRect.X += 2;
             txtRect.Width -= 2;
             int imageWidth, imageHeight;
-            Image image = c(item);
+            Image image = GetItemImage(item);
             bool drawSelected = false;
             GroupAppearance appearance = GroupAppearance.Flat;
             bool drawSelected1 = false, drawHot = false;
@@ -67,7 +67,7 @@ namespace Janus.Windows.ButtonBar
             Size imageSize = GetItemImageSize(item);
             imageHeight = imageSize.Height;
             imageWidth = imageSize.Width;
-            VisualStyle visualStyle = c(ThemedArea.Items);
+            VisualStyle visualStyle = GetVisualStyle(ThemedArea.Items);
 
             if (item.ImageAlignment == Alignment.Near)
             {
@@ -207,7 +207,7 @@ namespace Janus.Windows.ButtonBar
             }
             else if (this.largeImageList != null)
             {
-                int imageIndex = this.b(item);
+                int imageIndex = this.GetItemImageIndex(item);
                 PaintHelper.DrawImage(graphics, item.Icon, image, imageIndex,
                     this.largeImageList, imageEnabled, imageRect,
                     style.BackColor);

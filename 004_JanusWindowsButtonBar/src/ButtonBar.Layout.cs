@@ -23,9 +23,9 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Horizontal layout. Groups run left to right at full height, and primaryHelper and secondaryHelper are placed
-		/// around clientArea. d calls this instead of its own vertical pass.
+		/// around clientArea. LayoutGroups calls this instead of its own vertical pass.
 		/// </summary>
-		private void c(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
+		private void LayoutGroupsHorizontal(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
 			int left = this.workArea.Left;
 			int top = this.workArea.Top;
@@ -70,7 +70,7 @@ namespace Janus.Windows.ButtonBar
 						}
 
 						// The loop stops after the selected group, unless that group is last.
-						// Later groups are then placed by a(graphics, style). When the selected
+						// Later groups are then placed by ArrangeGroups(graphics, style). When the selected
 						// group is last there is no break, and clientArea is set after the loop from activeGroup's
 						// bounds.
 						if (group.Selected && group.Index != (this.groups.Count - 1))
@@ -136,7 +136,7 @@ namespace Janus.Windows.ButtonBar
 					activeGroup.ContainerControl.Visible = true;
 				}
 
-				r();
+				SetScrollButtonBorders();
 
 				return;
 			}
@@ -158,10 +158,10 @@ namespace Janus.Windows.ButtonBar
                 primaryHelper.Size = new Size(buttonSize, buttonSize);
                 primaryHelper.a(style.Merge(activeGroup.FormatStyle));
 
-                // p returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
+                // GetNextVisibleGroup returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
                 // edge to workArea.Right minus one button. Example: workArea.Right 500, activeGroup right 120, button
                 // 30 gives clientArea.X 120, width 350 and secondaryHelper at x 470.
-                ButtonBarGroup nextGroup = p();
+                ButtonBarGroup nextGroup = GetNextVisibleGroup();
 
                 if (activeGroup == nextGroup)
                 {
@@ -215,7 +215,7 @@ namespace Janus.Windows.ButtonBar
                 activeGroup.ContainerControl.Visible = true;
             }
 
-            r();
+            SetScrollButtonBorders();
 
             if (style != formatStyle)
             {
@@ -225,18 +225,18 @@ namespace Janus.Windows.ButtonBar
 
 		/// <summary>
 		/// Hiding activeGroup moves SelectedGroup to the next visible group, or to the previous one when
-		/// none follows. q returns activeGroup when neither exists. Showing a group while activeGroup is null selects
+		/// none follows. GetPreviousVisibleGroup returns activeGroup when neither exists. Showing a group while activeGroup is null selects
 		/// it. a(true) runs in every case.
 		/// </summary>
-		internal void a(ButtonBarGroup group, bool visible)
+		internal void SetGroupVisible(ButtonBarGroup group, bool visible)
 		{
 			if ((visible == false) && (group == activeGroup))
 			{
-				ButtonBarGroup nextGroup = p();
+				ButtonBarGroup nextGroup = GetNextVisibleGroup();
 
 				if (activeGroup == nextGroup)
 				{
-					nextGroup = q();
+					nextGroup = GetPreviousVisibleGroup();
 				}
 
 				this.SelectedGroup = nextGroup;
@@ -252,7 +252,7 @@ namespace Janus.Windows.ButtonBar
         /// Returns the first visible group after activeGroup in groups, or activeGroup itself when none follows. Callers
         /// compare the result with activeGroup to detect the last visible group.
         /// </summary>
-        private ButtonBarGroup p()
+        private ButtonBarGroup GetNextVisibleGroup()
         {
             for (int i = activeGroup.Index + 1; i < groups.Count; i++)
             {
@@ -271,7 +271,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Returns the nearest visible group before activeGroup, or activeGroup when none precedes it.
 		/// </summary>
-		private ButtonBarGroup q()
+		private ButtonBarGroup GetPreviousVisibleGroup()
 		{
 			for (int i = activeGroup.Index - 1; i >= 0; i--)
 			{
@@ -288,9 +288,9 @@ namespace Janus.Windows.ButtonBar
 		/// the appearance is Flat or PopUp, or the scroll-button style is Office2003. In that case
 		/// each side is chosen from BorderStyleInternal, the button positions and the group count.
 		/// </summary>
-		private void r()
+		private void SetScrollButtonBorders()
 		{
-			VisualStyle vs = this.c(ThemedArea.ScrollButton);
+			VisualStyle vs = this.GetVisualStyle(ThemedArea.ScrollButton);
 
 			if (orientation == ButtonBarOrientation.Vertical)
 			{
@@ -346,7 +346,7 @@ namespace Janus.Windows.ButtonBar
                         else
                         {
                             // secondaryHelper also gets a Left border when activeGroup is the last visible group.
-                            ButtonBarGroup lastGroup = p();
+                            ButtonBarGroup lastGroup = GetNextVisibleGroup();
 
                             if (this.activeGroup == lastGroup)
                             {
@@ -429,7 +429,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		// Draws the ButtonBar.
-		private void d(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
+		private void LayoutGroups(System.Drawing.Graphics graphics, ButtonBarFormatStyle formatStyle)
 		{
 			// activeGroupIsLast and hasContainerGroups are cleared on every pass. hasContainerGroups becomes true when a visible group has
 			// Container set. activeGroupIsLast becomes true only when activeGroup is the last visible group in RightBottom
@@ -443,7 +443,7 @@ namespace Janus.Windows.ButtonBar
 
 			    if (this.Orientation == ButtonBarOrientation.Horizontal)
 			    {
-			        this.c(graphics, formatStyle);
+			        this.LayoutGroupsHorizontal(graphics, formatStyle);
                     return;
 			    }
 
@@ -550,7 +550,7 @@ namespace Janus.Windows.ButtonBar
                         this.secondaryHelper.Size = new Size(barWidth, arrowHeight);
                     }
 
-                    this.r();
+                    this.SetScrollButtonBorders();
 
                     if (this.activeGroup != null)
                     {
@@ -583,7 +583,7 @@ namespace Janus.Windows.ButtonBar
                     primaryHelper.Size = new Size(buttonSize, buttonSize);
                     primaryHelper.a(baseStyle.Merge(activeGroup.FormatStyle));
 
-                    ButtonBarGroup nextGroup = p();
+                    ButtonBarGroup nextGroup = GetNextVisibleGroup();
 
                     if (activeGroup == nextGroup) // Is this group the last visible group
                     {
@@ -615,7 +615,7 @@ namespace Janus.Windows.ButtonBar
                 }
                 else
                 {
-                    ButtonBarGroup lastGroup = p();
+                    ButtonBarGroup lastGroup = GetNextVisibleGroup();
 
                     if (activeGroup == lastGroup) // Is this group the last visible group
                     {
@@ -651,9 +651,9 @@ namespace Janus.Windows.ButtonBar
                     }
                 }
 
-                // r runs last because it reads primaryHelper.Bounds and secondaryHelper.Bounds, which must already be
+                // SetScrollButtonBorders runs last because it reads primaryHelper.Bounds and secondaryHelper.Bounds, which must already be
                 // final.
-                r();
+                SetScrollButtonBorders();
 
                 if (formatStyle != baseStyle)
                 {
@@ -667,7 +667,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		// Return item at location or null.
-		private ButtonBarItem a(int x, int y)
+		private ButtonBarItem GetItemAt(int x, int y)
 		{
 			// Only activeGroup's items inside clientArea are tested. In LargeIcons view, the rectangle from b()
 			// grown by 2 px above and below also counts as a hit.
@@ -701,7 +701,7 @@ namespace Janus.Windows.ButtonBar
 
 
 		// Return group at location or null.
-		private ButtonBarGroup b(int x, int y)
+		private ButtonBarGroup GetGroupAt(int x, int y)
 		{
 			// Determine group from location.
 			foreach (ButtonBarGroup group in groups)
@@ -757,18 +757,18 @@ namespace Janus.Windows.ButtonBar
 				middle = false;
 				if (dragItem.Index < firstVisibleItem.Index)
 				{
-					firstVisibleItem = b(firstVisibleItem.Index);
+					firstVisibleItem = GetNextVisibleItem(firstVisibleItem.Index);
 				}
 			}
 
 			if (dragItem != null)
 			{
 				this.a(null, (ButtonBarItem)null);
-				ButtonBarItem oldItem = i(activeGroup);
+				ButtonBarItem oldItem = GetLastVisibleItem(activeGroup);
 
 				if (clientArea.Contains(point))
 				{
-					ButtonBarItem targetItem = a(point.X, point.Y);
+					ButtonBarItem targetItem = GetItemAt(point.X, point.Y);
 					// Dropping an item on itself leaves the order unchanged.
 					if (targetItem == dragItem)
 					{
@@ -803,7 +803,7 @@ namespace Janus.Windows.ButtonBar
 						{
 							if ((targetItem == oldItem) && middle != false)
 							{
-								// When the target is i(activeGroup), dropAfterItem decides whether dragItem goes after the
+								// When the target is GetLastVisibleItem(activeGroup), dropAfterItem decides whether dragItem goes after the
 								// target (drop + 1) or before it.
 								if (dropAfterItem == false)
 								{
@@ -891,7 +891,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			else if (dragGroup != null)
 			{
-				ButtonBarGroup targetGroup = b(point.X, point.Y);
+				ButtonBarGroup targetGroup = GetGroupAt(point.X, point.Y);
 				if (targetGroup != null)
 				{
 					bool wasSelected = false;
@@ -1013,7 +1013,7 @@ namespace Janus.Windows.ButtonBar
 		#region Internal methods
 
 		// Return the index of the group image from image list or -1 if not valid.
-		private int b(ButtonBarGroup group)
+		private int GetGroupImageIndex(ButtonBarGroup group)
 		{
 			// Lookup order: disabled index when the group or control is disabled, focus index when
 			// lr is Focus or SelectedFocus, then ImageIndex, then defaultGroupImageIndex. An index counts only if it
@@ -1060,7 +1060,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		// Return the image of the group or null.
-		private System.Drawing.Image c(ButtonBarGroup group)
+		private System.Drawing.Image GetGroupImage(ButtonBarGroup group)
 		{
 			// Image wins over any index. Otherwise the order matches the index lookup above.
 			if (group.Image != null)
@@ -1103,7 +1103,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		// Return the index used for item image from the image list or -1 if not found.
-		private int b(ButtonBarItem item)
+		private int GetItemImageIndex(ButtonBarItem item)
 		{
 			if (item.Image == null || item.Icon == null)
 			{
@@ -1174,7 +1174,7 @@ namespace Janus.Windows.ButtonBar
 		}
 
 		// return the image for the item
-		private System.Drawing.Image c(ButtonBarItem item)
+		private System.Drawing.Image GetItemImage(ButtonBarItem item)
 		{
 			if (item.Image != null)
 			{
@@ -1287,7 +1287,7 @@ namespace Janus.Windows.ButtonBar
 		#region Private Methods
 
 		// Draws indicator line for drop target.
-		private void a(System.Drawing.Graphics graphics, int index)
+		private void DrawDropIndicator(System.Drawing.Graphics graphics, int index)
 		{
 			int position = 0;
 			int oldLeft = this.dropLineStart;
@@ -1432,7 +1432,7 @@ namespace Janus.Windows.ButtonBar
 				if (position != 0)
 				{
 					this.dropLinePosition = position;
-					this.b(graphics, this.dropLinePosition, false);
+					this.DrawDropLine(graphics, this.dropLinePosition, false);
 				}
 			}
 		}
@@ -1442,7 +1442,7 @@ namespace Janus.Windows.ButtonBar
 		/// dropLineStart to dropLineEnd when they are set) at that height, or, when vertical, down
 		/// clientArea at that x.
 		/// </summary>
-		private void b(System.Drawing.Graphics graphics, int position, bool vertical)
+		private void DrawDropLine(System.Drawing.Graphics graphics, int position, bool vertical)
 		{
 			using (System.Drawing.Pen pen = new System.Drawing.Pen(this.customDropLineColor, 2))
 			{

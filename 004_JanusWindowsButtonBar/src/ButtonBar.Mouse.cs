@@ -145,7 +145,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			if (dropLinePosition != -1)
 			{
-				ButtonBarItem lastItem = i(activeGroup);
+				ButtonBarItem lastItem = GetLastVisibleItem(activeGroup);
 				if (orientation == ButtonBarOrientation.Horizontal && (activeGroup.View == ButtonBarView.LargeIcons || lastItem == null))
 				{
 					// The marker strip is 15 px wide and centred on gu (dropLinePosition-8 to dropLinePosition+6). dropLinePosition is
@@ -225,7 +225,7 @@ namespace Janus.Windows.ButtonBar
 					autoScrollingDown = false;
 					dragTargetGroup = null;
 				}
-				ButtonBarGroup targetGroup = this.b(point.X, point.Y);
+				ButtonBarGroup targetGroup = this.GetGroupAt(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
 				this.a(graphics, (ButtonBarItem)null);
 				if (dragItem != null && dragAppearance == DragMode.Automatic)
@@ -298,8 +298,8 @@ namespace Janus.Windows.ButtonBar
 					timer.Stop();
 					timer.Dispose();
 				}
-				ButtonBarItem targetItem = this.a(point.X, point.Y);
-				ButtonBarItem lastItem = this.i(activeGroup);
+				ButtonBarItem targetItem = this.GetItemAt(point.X, point.Y);
+				ButtonBarItem lastItem = this.GetLastVisibleItem(activeGroup);
 				// When no item is under the point, the last item counts as the target only when
 				// the point lies past its end. Gaps between items give no target.
 				if (targetItem == null && lastItem != null)
@@ -352,12 +352,12 @@ namespace Janus.Windows.ButtonBar
 									if (point.Y <= targetItem.Boundaries.Top + half)
 									{
 										dropAfterItem = false;
-										this.a(graphics, index);
+										this.DrawDropIndicator(graphics, index);
 									}
 									else
 									{
 										dropAfterItem = true;
-										this.a(graphics, index);
+										this.DrawDropIndicator(graphics, index);
 									}
 								}
 								else
@@ -366,36 +366,36 @@ namespace Janus.Windows.ButtonBar
 									if (point.X <= targetItem.Boundaries.Left + half)
 									{
 										dropAfterItem = false;
-										this.a(graphics, index);
+										this.DrawDropIndicator(graphics, index);
 									}
 									else
 									{
 										dropAfterItem = true;
-										this.a(graphics, index);
+										this.DrawDropIndicator(graphics, index);
 									}
 								}
 							}
 							else
 							{
 								dropAfterItem = false;
-								this.a(graphics, index);
+								this.DrawDropIndicator(graphics, index);
 							}
 						}
 						else if (targetItem.Index == lastItem.Index)
 						{
 							dropAfterItem = true;
-							this.a(graphics, index);
+							this.DrawDropIndicator(graphics, index);
 						}
 						else if (dropLinePosition != -1)
-							this.a(graphics, -1);
+							this.DrawDropIndicator(graphics, -1);
 					}
 				}
 				else
 				{
 					if (lastItem == null)
-						this.b(graphics, 0, false);
+						this.DrawDropLine(graphics, 0, false);
 					else if (DragStyle == DragStyle.Normal)
-						this.a(graphics, -1);
+						this.DrawDropIndicator(graphics, -1);
 					if (DragStyle == DragStyle.InvertedRect)
 						this.a(graphics, (ButtonBarItem)null);
 				}
@@ -449,7 +449,7 @@ namespace Janus.Windows.ButtonBar
 			if (e.EscapePressed)
 			{
 				if (dropLinePosition != -1)
-					this.a(null, -1);
+					this.DrawDropIndicator(null, -1);
 				if (dropItemIndex != -1)
 					this.a(null, (ButtonBarItem)null);
 				if (dropButtonIndex != -1)
@@ -461,7 +461,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnMouseLeave(EventArgs e)
 		{
 			base.OnMouseLeave(e);
-			this.e((ButtonBarItem)null);
+			this.SetHotItem((ButtonBarItem)null);
 			g((ButtonBarGroup)null);
 		}
 
@@ -513,7 +513,7 @@ namespace Janus.Windows.ButtonBar
 				secondaryHelper.a(false);
 				primaryHelper.a(false);
 			}
-			D();
+			ShowScrollButtons();
 		}
 
 		[DefaultValue(true)]
@@ -583,7 +583,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			if (clientArea.Contains(e.X, e.Y))
 			{
-				ButtonBarItem item = this.a(e.X, e.Y);
+				ButtonBarItem item = this.GetItemAt(e.X, e.Y);
 				g((ButtonBarGroup)null);
 				if (item != null)
 				{
@@ -607,7 +607,7 @@ namespace Janus.Windows.ButtonBar
 								toolTipItemIndex = -1;
 								toolTipGroupIndex = -1;
 							}
-							this.e(item);
+							this.SetHotItem(item);
 							return;
 						}
 					}
@@ -620,10 +620,10 @@ namespace Janus.Windows.ButtonBar
 					toolTipItemIndex = -1;
 					toolTipGroupIndex = -1;
 				}
-				this.e((ButtonBarItem)null);
+				this.SetHotItem((ButtonBarItem)null);
 				return;
 			}
-			ButtonBarGroup group = this.b(e.X, e.Y);
+			ButtonBarGroup group = this.GetGroupAt(e.X, e.Y);
 			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, dragGroup)) && group.Enabled)
 			{
 				this.a(group.Cursor);
@@ -653,7 +653,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				g((ButtonBarGroup)null);
 			}
-			this.e((ButtonBarItem)null);
+			this.SetHotItem((ButtonBarItem)null);
 		}
 
 		[Description("Indicates whether the user can drag groups to change their position in the ButtonBar.")]
@@ -846,20 +846,20 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (clientArea.Contains(e.X, e.Y))
 				{
-					ButtonBarItem item = this.a(e.X, e.Y);
+					ButtonBarItem item = this.GetItemAt(e.X, e.Y);
 					if (item != null && item.Enabled && activeGroup.Enabled)
 					{
-						this.e((ButtonBarItem)null);
+						this.SetHotItem((ButtonBarItem)null);
 						item.state = ItemState.SelectedFocus;
 						pressedItem = item;
-						this.e(item);
+						this.SetHotItem(item);
 						dragItem = item;
 						return;
 					}
 				}
 				else
 				{
-					ButtonBarGroup group = this.b(e.X, e.Y);
+					ButtonBarGroup group = this.GetGroupAt(e.X, e.Y);
 					if (group != null && group.Enabled)
 					{
 						group.state = ItemState.Selected;
@@ -925,7 +925,7 @@ namespace Janus.Windows.ButtonBar
 			mouseDownPoint = Point.Empty;
 			if (!clientArea.Contains(e.X, e.Y))
 			{
-				ButtonBarGroup group = this.b(e.X, e.Y);
+				ButtonBarGroup group = this.GetGroupAt(e.X, e.Y);
 				if (group != null && group.state == ItemState.Selected)
 				{
 					GroupEventArgs groupArgs = new GroupEventArgs(group);
@@ -936,7 +936,7 @@ namespace Janus.Windows.ButtonBar
 					if (!Object.ReferenceEquals(group, activeGroup))
 					{
 						firstVisibleItem = null;
-						this.e((ButtonBarItem)null);
+						this.SetHotItem((ButtonBarItem)null);
 						// The InitializeGroup path is taken only when hasContainerGroups is off, clientArea has area and no
 						// unfold effect is set. Otherwise the group is assigned directly.
 						if (!hasContainerGroups && clientArea.Height > 0 && clientArea.Width > 0 && unfoldEffect == UnfoldEffect.None)
@@ -948,7 +948,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				ButtonBarItem item = this.a(e.X, e.Y);
+				ButtonBarItem item = this.GetItemAt(e.X, e.Y);
 				if (item != null)
 				{
 					// A click fires only when the button is released on the same item that was
@@ -987,8 +987,8 @@ namespace Janus.Windows.ButtonBar
 			// After release, a selected item that was left in a non-Normal state is redrawn.
 			if (selectedItem != null && selectedItem.state != ItemState.Normal && !keepSelection)
 			{
-				this.e(selectedItem);
-				this.e((ButtonBarItem)null);
+				this.SetHotItem(selectedItem);
+				this.SetHotItem((ButtonBarItem)null);
 			}
 		}
 
@@ -1053,7 +1053,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal void a(Boolean resetItem)
 		{
-			this.e((ButtonBarItem)null);
+			this.SetHotItem((ButtonBarItem)null);
 			if (resetItem)
 				firstVisibleItem = null;
 			controlAreaPainted = false;
@@ -1133,7 +1133,7 @@ namespace Janus.Windows.ButtonBar
 		/// to Selected when it is the kept selection; the new one shows Focus unless it is pressed
 		/// or selected. Both are redrawn.
 		/// </summary>
-		private void e(ButtonBarItem item)
+		private void SetHotItem(ButtonBarItem item)
 		{
 			if (!Object.ReferenceEquals(hoverItem, item))
 			{

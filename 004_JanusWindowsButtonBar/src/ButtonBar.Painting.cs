@@ -30,7 +30,7 @@ namespace Janus.Windows.ButtonBar
 			if (!controlAreaPainted) {
 				Graphics gg = CreateGraphics();
 				ButtonBarFormatStyle f = groupsBackgroundFormatStyle;
-				this.d(gg, f);
+				this.LayoutGroups(gg, f);
 				gg.Dispose();
 			}
 			
@@ -124,10 +124,10 @@ namespace Janus.Windows.ButtonBar
 					// place, but before visibility handling and the refresh.
 					this.OnGroupSelected(e);
 					
-					// A group that is hidden can still become selected. a(group, false) is then
+					// A group that is hidden can still become selected. SetGroupVisible(group, false) is then
 					// applied to it.
 					if (activeGroup != null && !activeGroup.Visible)
-						this.a(activeGroup, false);
+						this.SetGroupVisible(activeGroup, false);
 					
 					this.a(true);
 				}
@@ -170,7 +170,7 @@ namespace Janus.Windows.ButtonBar
 			get {
 				// None is kept as is. Otherwise an Office2003 border style always paints as Flat.
 				if (BorderStyle == Janus.Windows.ButtonBar.BorderStyle.None) return BorderStyle;
-				if (c(ThemedArea.Border) == VisualStyle.Office2003) {
+				if (GetVisualStyle(ThemedArea.Border) == VisualStyle.Office2003) {
 					return Janus.Windows.ButtonBar.BorderStyle.Flat;
 				} else return BorderStyle;
 			}
@@ -304,7 +304,7 @@ namespace Janus.Windows.ButtonBar
 					internalImageList.Images[2], internalImageList.Images[3]);
 				
 			imgLocation = Point.Empty;
-			this.a(e.Graphics, e.ClipRectangle, true);
+			this.PaintControl(e.Graphics, e.ClipRectangle, true);
 			
 			OnGroupMouseInvalidated();
 			OnAfterPaint();
@@ -320,7 +320,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = PointToClient(Cursor.Position);
 			if (ClientRectangle.Contains(point) && !clientArea.Contains(point))
-				g(this.b(point.X, point.Y));
+				g(this.GetGroupAt(point.X, point.Y));
 		}
 
 		/// <summary>
@@ -668,7 +668,7 @@ namespace Janus.Windows.ButtonBar
 		internal void DrawAreaBackground(Graphics g, ButtonBarArea area, object obj)
 		{
 			if (area == ButtonBarArea.ButtonBar) {
-				a(g, this.ClientRectangle, false);
+				PaintControl(g, this.ClientRectangle, false);
 				return;
 			}
 
@@ -738,7 +738,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			long lastTime = DateTime.Now.Ticks;
 
-			VisualStyle gradientRenderingStyle = c(ThemedArea.Groups);
+			VisualStyle gradientRenderingStyle = GetVisualStyle(ThemedArea.Groups);
 
 			Rectangle brRTmp = rect;
 			// Text rectangle, for example with rect = (0,0,100,24): Inflate gives (2,2,96,20),
@@ -850,7 +850,7 @@ namespace Janus.Windows.ButtonBar
 				}
 			}
 
-			Image groupImg = c(group);
+			Image groupImg = GetGroupImage(group);
 			Size sizImg;
 			int imgHeight, imgWidth, imgTop, imgLeft;
 			int imageIndex;
@@ -891,7 +891,7 @@ namespace Janus.Windows.ButtonBar
 				}
 
 				if (IsThemed(ThemedArea.Groups) == false) {
-					imageIndex = b(group);
+					imageIndex = GetGroupImageIndex(group);
 					PaintHelper.DrawImage(g, group.Icon, groupImg, imageIndex, this.smallImageList,
 						bEnabled, rcText, fmtStyleHeader.BackColor);
 				}
@@ -915,7 +915,7 @@ namespace Janus.Windows.ButtonBar
 					alignStringFormat.FormatFlags = StringFormatFlags.DirectionVertical;
 					rotation = 0;
 					if (IsThemed(ThemedArea.Groups) == false) {
-						this.a(g, group, brRTmp, alignStringFormat, actualFmtStyle);
+						this.PaintGroupText(g, group, brRTmp, alignStringFormat, actualFmtStyle);
 						return;
 					}
 				}
@@ -1062,7 +1062,7 @@ namespace Janus.Windows.ButtonBar
 					scrollHelper = new ThemePainter(internalImageList.Images[0], internalImageList.Images[1],
 						internalImageList.Images[2], internalImageList.Images[3]);
 				}
-				VisualStyle vsStyleBackground = c(ThemedArea.Background);
+				VisualStyle vsStyleBackground = GetVisualStyle(ThemedArea.Background);
 
 				float rot = 0;
 				if (orientation == ButtonBarOrientation.Horizontal) {

@@ -578,12 +578,12 @@ namespace Janus.Windows.ButtonBar
 			// clientArea.Bottom counts as inside.
 			if (point.Y < this.clientArea.Top || point.Y > this.clientArea.Bottom) 
 			{
-				if (this.b(point.X, point.Y) != null)
+				if (this.GetGroupAt(point.X, point.Y) != null)
 					return Janus.Windows.ButtonBar.HitTest.ButtonBarGroup;
 			}
 			else
 			{
-				if (this.a(point.X, point.Y)!=null)
+				if (this.GetItemAt(point.X, point.Y)!=null)
 					return Janus.Windows.ButtonBar.HitTest.ButtonBarItem;
 			}
 			return Janus.Windows.ButtonBar.HitTest.None;
@@ -596,7 +596,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = Cursor.Position;
 			point = this.PointToClient(point);
-			return this.a(point.X, point.Y);
+			return this.GetItemAt(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -606,7 +606,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="y">Specifies the y-coordinate of the point relative to control's client area.</param>
 		public ButtonBarItem GetItemFromPoint(int x, int y)
 		{
-			return this.a(x, y);
+			return this.GetItemAt(x, y);
 		}
 
 		/// <summary>
@@ -615,7 +615,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="point">The point relative to the control's client area.</param>
 		public ButtonBarItem GetItemFromPoint(Point point)
 		{
-			return this.a(point.X, point.Y);
+			return this.GetItemAt(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -625,7 +625,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = Cursor.Position;
 			point = this.PointToClient(point);
-			return this.b(point.X, point.Y);
+			return this.GetGroupAt(point.X, point.Y);
 		}
 
 		/// <summary>
@@ -635,7 +635,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="y">Specifies the y-coordinate of the point relative to control's client area.</param>
 		public ButtonBarGroup GetGroupFromPoint(int x, int y)
 		{
-			return this.b(x, y);
+			return this.GetGroupAt(x, y);
 		}
 
 		/// <summary>
@@ -644,7 +644,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="point">The point relative to the control's client area.</param>
 		public ButtonBarGroup GetGroupFromPoint(Point point)
 		{
-			return this.b(point.X, point.Y);
+			return this.GetGroupAt(point.X, point.Y);
 		}
 
 		#endregion
@@ -747,14 +747,14 @@ namespace Janus.Windows.ButtonBar
 				horizontal = true;
 			}
 
-			lastItem = this.i(this.activeGroup);
+			lastItem = this.GetLastVisibleItem(this.activeGroup);
 
 			if (this.firstVisibleItem == null) 
 			{
 				return;
 			}
 
-			firstItem = this.c(this.firstVisibleItem.index);
+			firstItem = this.GetPreviousVisibleItem(this.firstVisibleItem.index);
 			
 			if (firstItem == null) 
 			{
@@ -887,7 +887,7 @@ namespace Janus.Windows.ButtonBar
 			} 
 			else 
 			{
-				firstVisibleItem = this.a(this.clientArea.Left + 1, this.clientArea.Top + 1);
+				firstVisibleItem = this.GetItemAt(this.clientArea.Left + 1, this.clientArea.Top + 1);
 			}
 			// At index 0 there is nothing left to scroll back to, so the up button is hidden.
 			if (this.firstVisibleItem != null && this.firstVisibleItem.Index == 0) 

@@ -228,7 +228,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Paints the HeaderArea of the ButtonBar
 		/// </summary>
-		private void a(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
+		private void PaintHeaderArea(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
 		{
 			if (!headerGroupVisible)
 				return;
@@ -275,7 +275,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Paints the ItemArea of the ButtonBar
 		/// </summary>
-		private void b(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
+		private void PaintItemArea(Graphics grfx, Rectangle clipRectangle, ButtonBarFormatStyle style)
 		{
 			// Returning here keeps SelectedGroup from being read below when there are no groups.
 			if (Groups.Count <= 0)
@@ -422,7 +422,7 @@ namespace Janus.Windows.ButtonBar
 						handled = e.Handled;
 					}
 					if (!handled)
-						a(grfx, item, itemStyle, true);
+						PaintItem(grfx, item, itemStyle, true);
 
 					if (itemStyle != groupItemsFormatStyle)
 						itemStyle.DisposeResources();
@@ -451,7 +451,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="itemGroup">A group.</param>
 		/// <returns>A ButtonBarItem object, It is the first visible item in the group.</returns>
 		/// -----------------------------------------------------------------------------
-		private ButtonBarItem h(ButtonBarGroup itemGroup)
+		private ButtonBarItem GetFirstVisibleItem(ButtonBarGroup itemGroup)
 		{
 			if (itemGroup == null)
 				return null;
@@ -473,7 +473,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="itemGroup">A group.</param>
 		/// <returns>A ButtonBarItem object, It is the last visible item in the group.</returns>
 		/// -----------------------------------------------------------------------------
-		private ButtonBarItem i(ButtonBarGroup itemGroup)
+		private ButtonBarItem GetLastVisibleItem(ButtonBarGroup itemGroup)
 		{
 			if (itemGroup == null)
 				return null;
@@ -498,7 +498,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="index">Specifies the index of the lastly item referred.</param>
 		/// <returns>A ButtonBarItem object.</returns>
 		/// -----------------------------------------------------------------------------
-		private ButtonBarItem b(int index)
+		private ButtonBarItem GetNextVisibleItem(int index)
 		{
 			ButtonBarGroup grp = activeGroup;
 			if (grp == null)
@@ -524,7 +524,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="index">Specifies the index of the lastly item referred.</param>
 		/// <returns>A ButtonBarItem object.</returns>
 		/// -----------------------------------------------------------------------------
-		private ButtonBarItem c(int index)
+		private ButtonBarItem GetPreviousVisibleItem(int index)
 		{
 			ButtonBarGroup grp = activeGroup;
 			if (grp == null)
@@ -545,10 +545,10 @@ namespace Janus.Windows.ButtonBar
 		/// Shows or hides the two scroll buttons primaryHelper and secondaryHelper. Both are hidden when clientArea has no height
 		/// (vertical) or no width (horizontal).
 		/// </summary>
-		private void D()
+		private void ShowScrollButtons()
 		{
-			ButtonBarItem firstItem = h(activeGroup);
-			ButtonBarItem lastItem = i(activeGroup);
+			ButtonBarItem firstItem = GetFirstVisibleItem(activeGroup);
+			ButtonBarItem lastItem = GetLastVisibleItem(activeGroup);
 
 			if (orientation == ButtonBarOrientation.Vertical)
 			{
@@ -633,7 +633,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						//If the image of the last item is outside the ClientRectangle
 						//show the Right Button
-						lastItem = i(activeGroup);
+						lastItem = GetLastVisibleItem(activeGroup);
 						if (lastItem != null)
 						{
 							// There is a 10 px slack. If the last image ends at 95 and clientArea.Right is
@@ -702,7 +702,7 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		/// <param name="ca">The themed area to update.</param>
 		/// -----------------------------------------------------------------------------
-		internal void b(ThemedArea ca)
+		internal void UpdateThemedArea(ThemedArea ca)
 		{
 			// Border needs no format style update. It returns early, so the later Border case
 			// never runs.
@@ -712,7 +712,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			}
 
-			VisualStyle vs = c(ca);
+			VisualStyle vs = GetVisualStyle(ca);
 			switch (ca)
 			{
 				case ThemedArea.Background:
@@ -750,12 +750,12 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="clipRectangle">The clip rectangle.</param>
 		/// <param name="b">Specifies whether the items and group headers are painted.</param>
 		/// -----------------------------------------------------------------------------
-		private void a(Graphics grfx, Rectangle clipRectangle, bool b)
+		private void PaintControl(Graphics grfx, Rectangle clipRectangle, bool b)
 		{
 			ButtonBarFormatStyle ControlAreaStyle = this.CreateDefaultFormatStyle();
 
 			System.Drawing.Rectangle rec = base.ClientRectangle;
-			VisualStyle vs = c(ThemedArea.Background);
+			VisualStyle vs = GetVisualStyle(ThemedArea.Background);
 
 			#region Paint the background
 
@@ -838,7 +838,7 @@ namespace Janus.Windows.ButtonBar
 				// after, so later paints skip the call until something clears the flag.
 				if (!controlAreaPainted)
 				{
-					d(grfx, ControlAreaStyle);
+					LayoutGroups(grfx, ControlAreaStyle);
 					controlAreaPainted = true;
 				}
 				if (!groupsBackgroundPainted)
@@ -849,8 +849,8 @@ namespace Janus.Windows.ButtonBar
 				// The items area is painted only for a selected group that is not a Container.
 				// Headers are painted afterwards so they sit over the item background.
 				if (activeGroup != null && !activeGroup.Container)
-					this.b(grfx, clipRectangle, ControlAreaStyle);
-				a(grfx, clipRectangle, ControlAreaStyle);
+					this.PaintItemArea(grfx, clipRectangle, ControlAreaStyle);
+				PaintHeaderArea(grfx, clipRectangle, ControlAreaStyle);
 			}
 
 			// Borders are painted after the content, so they end up over any header or item
@@ -860,7 +860,7 @@ namespace Janus.Windows.ButtonBar
 
 			if (this.IsThemed(ThemedArea.Border) && BorderStyleInternal != Janus.Windows.ButtonBar.BorderStyle.None)
 			{
-				if (c(ThemedArea.Border) == VisualStyle.Office2003)
+				if (GetVisualStyle(ThemedArea.Border) == VisualStyle.Office2003)
 				{
 					Pen linePen = new Pen(scrollHelper.office2003Border);
 					rec = PaintHelper.DrawBorder(grfx, linePen, rec);
@@ -948,7 +948,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="themedArea">The area to be painted.</param>
 		/// <returns>The VisualStyle that will used to draw the specific area.</returns>
 		/// -----------------------------------------------------------------------------
-		internal VisualStyle c(ThemedArea themedArea)
+		internal VisualStyle GetVisualStyle(ThemedArea themedArea)
 		{
 			VisualStyle visualStyle = VisualStyle.Default;
 			switch (themedArea)
@@ -1070,7 +1070,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="itemStyleToUse">The ButtonBarFormatStyle to use when painting the item.</param>
 		/// <param name="drawItemName">Specifies wether the name of the item will drawn or not.</param>
 		/// -----------------------------------------------------------------------------
-		private void a(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemStyleToUse, bool drawItemName)
+		private void PaintItem(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemStyleToUse, bool drawItemName)
 		{
 			// In the SelectedFocus branch below, both variants are derived from itemStyleToUse.
 			// Only the hoverItemFormatStyle variant is kept. The selectedItemFormatStyle variant is passed to d() when it is a separate
@@ -1085,7 +1085,7 @@ namespace Janus.Windows.ButtonBar
 			// An item counts as enabled only if the item, the control and the selected group are
 			// all enabled. A disabled item never gets the selected or focused style.
 			bool itemEnabled = item.Enabled && Enabled && activeGroup.Enabled;
-			VisualStyle vs = c(ThemedArea.Items);
+			VisualStyle vs = GetVisualStyle(ThemedArea.Items);
 
 			GroupAppearance groupAppearance = GroupAppearance.Flat;
 
@@ -1186,22 +1186,22 @@ namespace Janus.Windows.ButtonBar
 					imageToDraw.Offset(1, 1);
 			}
 
-			Image image = c(item);
-			int alpha;
-			// Only a focused, enabled item with focusedImageWithoutAlpha set takes the overload without alpha. Every
-			// other item passes the alpha from b(item) and its enabled state.
+			Image image = GetItemImage(item);
+			int imageIndex;
+			// Only a focused, enabled item with focusedImageWithoutAlpha set takes the overload without an image index. Every
+			// other item passes the index from GetItemImageIndex(item) and its enabled state.
 			if (itemFocused && itemEnabled && focusedImageWithoutAlpha)
 			{
 				PaintHelper.DrawImage(grfx, item.Icon, image, imageToDraw);
 			}
 			else
 			{
-				alpha = b(item);
-				PaintHelper.DrawImage(grfx, item.Icon, image, alpha, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
+				imageIndex = GetItemImageIndex(item);
+				PaintHelper.DrawImage(grfx, item.Icon, image, imageIndex, largeImageList, itemEnabled, imageToDraw, itemStyleToUse.BackColor);
 			}
 
 			if (drawItemName)
-				a(grfx, item, aux2, vs);
+				PaintItemText(grfx, item, aux2, vs);
 
 			// d() is called only when aux2 was derived here, so the caller's itemStyleToUse is
 			// never passed to it.
@@ -1223,7 +1223,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="stringFormat">A StringFormat to be used by the string.</param>
 		/// <param name="groupStyle">Indicates the style in which the FontAppearance of the group is.</param>
 		/// -----------------------------------------------------------------------------
-		private void a(Graphics grfx, ButtonBarGroup group, System.Drawing.Rectangle textRectangle, System.Drawing.StringFormat stringFormat, ButtonBarFormatStyle groupStyle)
+		private void PaintGroupText(Graphics grfx, ButtonBarGroup group, System.Drawing.Rectangle textRectangle, System.Drawing.StringFormat stringFormat, ButtonBarFormatStyle groupStyle)
 		{
 			// This method disposes stringFormat. Callers must not use it after the call.
 			stringFormat.LineAlignment = StringAlignment.Center;
@@ -1266,7 +1266,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="itemFormatStyle">The style used to paint the text.</param>
 		/// <param name="vs">The VisualStyle of the items.</param>
 		/// -----------------------------------------------------------------------------
-		private void a(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemFormatStyle, VisualStyle vs)
+		private void PaintItemText(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemFormatStyle, VisualStyle vs)
 		{
 
 			bool nst = false;

@@ -430,7 +430,7 @@ namespace Janus.Windows.ButtonBar
 					// Visibility changes are passed to the owning bar. A group with no collection
 					// only stores the new value.
 					if (this.groupCollection != null)
-						this.groupCollection.a().a(this, value);
+						this.groupCollection.a().SetGroupVisible(this, value);
 				}
 			}
 		}

@@ -138,14 +138,14 @@ namespace Janus.Windows.ButtonBar
 				return;
 			if (group.Container)
 				buttonBar.f(group);
-			buttonBar.a(group, group.Visible);
+			buttonBar.SetGroupVisible(group, group.Visible);
 		}
 
 		protected override void OnRemove(int index, object value)
 		{
 			// The bar moves its selection off a group before the group leaves.
 			if (buttonBar != null && raiseEvents && buttonBar.SelectedGroup == value && Count > 1)
-				buttonBar.a((ButtonBarGroup)value, false);
+				buttonBar.SetGroupVisible((ButtonBarGroup)value, false);
 		}
 
 		protected override void OnRemoveComplete(int index, object value)
