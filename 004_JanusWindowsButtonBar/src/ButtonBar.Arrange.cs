@@ -46,7 +46,7 @@ namespace Janus.Windows.ButtonBar
 					}
 
 					Invalidate( this.clientArea );
-					this.a(false);
+					this.RefreshLayout(false);
 					// pimItem was looked up before the shift. Horizontally the item is instead
 					// found one pixel inside the top-left corner of clientArea, after the shift.
 					if( this.firstVisibleItem.Index < iterItem.Index )
@@ -186,7 +186,7 @@ namespace Janus.Windows.ButtonBar
 				if( this.smallImageList != value )
 				{
 					this.smallImageList = value;
-					a(false);
+					RefreshLayout(false);
 				}
 			}
 		}
@@ -215,7 +215,7 @@ namespace Janus.Windows.ButtonBar
 					this.primaryHelper.SetMode( true );
 					this.primaryHelper.Bounds = Rectangle.Empty;
 					this.primaryHelper.ScrollLocation = value;
-					a(true);
+					RefreshLayout(true);
 				}
 			}
 		}
@@ -236,7 +236,7 @@ namespace Janus.Windows.ButtonBar
 				if( this.largeImageList != value )
 				{
 					this.largeImageList = value;
-					a(false);
+					RefreshLayout(false);
 				}
 			}
 		}
@@ -1001,7 +1001,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
-							f( iter );
+							UpdateGroupContainer( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
 						if( grp.bar == null )
 						{
@@ -1044,7 +1044,7 @@ namespace Janus.Windows.ButtonBar
 					{
 						hasContainerGroups = true;
 						if( iter.ContainerControl == null )
-							f( iter );
+							UpdateGroupContainer( iter );
 						ButtonBarContainerControl grp = iter.ContainerControl;
                         if (grp.bar == null)
                         {
@@ -1084,7 +1084,7 @@ namespace Janus.Windows.ButtonBar
 				if( headerGroupVisible != value )
 				{
 					headerGroupVisible = value;
-					a(false);
+					RefreshLayout(false);
 				}
 			}
 		}

@@ -328,7 +328,7 @@ namespace Janus.Windows.ButtonBar
             if (this.groupsFormatStyle.ShouldSerialize())
             {
                 this.groupsFormatStyle.Reset();
-                a(false);
+                RefreshLayout(false);
             }
         }
         /// <summary>
@@ -384,7 +384,7 @@ namespace Janus.Windows.ButtonBar
                 this.itemsFormatStyle.Reset();
                 // Item styles affect every item, so items are refreshed rather than the control
                 // only being invalidated.
-                a(false);
+                RefreshLayout(false);
             }
         }
         /// <summary>
@@ -438,7 +438,7 @@ namespace Janus.Windows.ButtonBar
             if (this.hoverItemFormatStyle.ShouldSerialize())
             {
                 this.hoverItemFormatStyle.Reset();
-                a(false);
+                RefreshLayout(false);
             }
         }
         /// <summary>

@@ -57,7 +57,7 @@ namespace Janus.Windows.ButtonBar
 							hasContainerGroups = true;
 							if (group.ContainerControl == null)
 							{
-								f(group);
+								UpdateGroupContainer(group);
 							}
 
 							ButtonBarContainerControl container = group.ContainerControl;
@@ -109,8 +109,8 @@ namespace Janus.Windows.ButtonBar
 					group.SetHeaderBounds(Rectangle.Empty);
 				}
 
-				secondaryHelper.a(style);
-				primaryHelper.a(style);
+				secondaryHelper.SetFormatStyle(style);
+				primaryHelper.SetFormatStyle(style);
 
 				// RightBottom puts both buttons on the top row at clientArea's edges, sized to the system
 				// scroll arrows. Otherwise both are inset 5 px from the sides and 6 px from the
@@ -156,7 +156,7 @@ namespace Janus.Windows.ButtonBar
 
                 primaryHelper.Location = new Point(activeGroup.Bounds.Left, workArea.Top);
                 primaryHelper.Size = new Size(buttonSize, buttonSize);
-                primaryHelper.a(style.Merge(activeGroup.FormatStyle));
+                primaryHelper.SetFormatStyle(style.Merge(activeGroup.FormatStyle));
 
                 // GetNextVisibleGroup returns activeGroup when no visible group follows it. Then clientArea spans from activeGroup's right
                 // edge to workArea.Right minus one button. Example: workArea.Right 500, activeGroup right 120, button
@@ -173,7 +173,7 @@ namespace Janus.Windows.ButtonBar
 
                     secondaryHelper.Location = new Point(clientArea.Right, primaryHelper.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                    secondaryHelper.a(primaryHelper.g());
+                    secondaryHelper.SetFormatStyle(primaryHelper.GetFormatStyle());
                 }
                 else
                 {
@@ -187,7 +187,7 @@ namespace Janus.Windows.ButtonBar
 
                     secondaryHelper.Location = new Point(nextGroup.Bounds.Left, workArea.Top);
                     secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                    secondaryHelper.a(style.Merge(groups[activeGroup.Index + 1].FormatStyle));
+                    secondaryHelper.SetFormatStyle(style.Merge(groups[activeGroup.Index + 1].FormatStyle));
                 }
             }
             else
@@ -202,11 +202,11 @@ namespace Janus.Windows.ButtonBar
 
                 primaryHelper.Location = new Point(clientArea.Left + 5, clientArea.Top + 6);
                 primaryHelper.Size = new Size(arrowWidth, barHeight);
-                primaryHelper.a(style);
+                primaryHelper.SetFormatStyle(style);
 
                 secondaryHelper.Location = new Point(clientArea.Right - (arrowWidth + 5), clientArea.Top + 6);
                 secondaryHelper.Size = new Size(arrowWidth, barHeight);
-                secondaryHelper.a(style);
+                secondaryHelper.SetFormatStyle(style);
             }
 
             if ((activeGroup != null) && (activeGroup.Container == true) && (activeGroup.ContainerControl != null))
@@ -226,7 +226,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Hiding activeGroup moves SelectedGroup to the next visible group, or to the previous one when
 		/// none follows. GetPreviousVisibleGroup returns activeGroup when neither exists. Showing a group while activeGroup is null selects
-		/// it. a(true) runs in every case.
+		/// it. RefreshLayout(true) runs in every case.
 		/// </summary>
 		internal void SetGroupVisible(ButtonBarGroup group, bool visible)
 		{
@@ -245,7 +245,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				this.SelectedGroup = group;
 			}
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 
         /// <summary>
@@ -480,7 +480,7 @@ namespace Janus.Windows.ButtonBar
 								hasContainerGroups = true;
 								if (group.ContainerControl == null)
 								{
-									f(group);
+									UpdateGroupContainer(group);
 								}
 
 								ButtonBarContainerControl container = group.ContainerControl;
@@ -529,8 +529,8 @@ namespace Janus.Windows.ButtonBar
                         group.SetHeaderBounds(Rectangle.Empty);
                     }
 
-                    this.secondaryHelper.a(baseStyle);
-                    this.primaryHelper.a(baseStyle);
+                    this.secondaryHelper.SetFormatStyle(baseStyle);
+                    this.primaryHelper.SetFormatStyle(baseStyle);
 
                     // RightBottom puts both buttons flush with clientArea's right edge, primaryHelper at the top and
                     // secondaryHelper at the bottom. Otherwise they are inset 5 px from the right, primaryHelper 6 px down
@@ -581,7 +581,7 @@ namespace Janus.Windows.ButtonBar
 
                     primaryHelper.Location = new Point(activeGroup.Bounds.Right, activeGroup.Bounds.Top);
                     primaryHelper.Size = new Size(buttonSize, buttonSize);
-                    primaryHelper.a(baseStyle.Merge(activeGroup.FormatStyle));
+                    primaryHelper.SetFormatStyle(baseStyle.Merge(activeGroup.FormatStyle));
 
                     ButtonBarGroup nextGroup = GetNextVisibleGroup();
 
@@ -598,7 +598,7 @@ namespace Janus.Windows.ButtonBar
 
                         secondaryHelper.Location = new Point(this.primaryHelper.Left, clientArea.Bottom);
                         secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                        secondaryHelper.a(primaryHelper.g());
+                        secondaryHelper.SetFormatStyle(primaryHelper.GetFormatStyle());
                     }
                     else
                     {
@@ -610,7 +610,7 @@ namespace Janus.Windows.ButtonBar
 
                         secondaryHelper.Location = new Point(nextGroup.Bounds.Right, clientArea.Bottom);
                         secondaryHelper.Size = new Size(buttonSize, buttonSize);
-                        secondaryHelper.a(baseStyle.Merge(this.Groups[this.activeGroup.Index].FormatStyle));
+                        secondaryHelper.SetFormatStyle(baseStyle.Merge(this.Groups[this.activeGroup.Index].FormatStyle));
                     }
                 }
                 else
@@ -631,8 +631,8 @@ namespace Janus.Windows.ButtonBar
                     this.secondaryHelper.Location = new Point(clientArea.Right - (barWidth + 5), clientArea.Bottom - (arrowHeight + 5));
                     this.secondaryHelper.Size = new Size(barWidth, arrowHeight);
 
-                    secondaryHelper.a(baseStyle);
-                    primaryHelper.a(baseStyle);
+                    secondaryHelper.SetFormatStyle(baseStyle);
+                    primaryHelper.SetFormatStyle(baseStyle);
                     
                 }
 
@@ -946,11 +946,11 @@ namespace Janus.Windows.ButtonBar
 			}
 			set
 			{
-				// Assigning the same value does nothing. A change calls a(false).
+				// Assigning the same value does nothing. A change calls RefreshLayout(false).
 				if (defaultGroupImageIndex != value)
 				{
 					defaultGroupImageIndex = value;
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}
@@ -977,7 +977,7 @@ namespace Janus.Windows.ButtonBar
 				if (defaultItemSmallImageIndex != value)
 				{
 					this.defaultItemSmallImageIndex = value;
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}
@@ -1003,7 +1003,7 @@ namespace Janus.Windows.ButtonBar
 				if (defaultItemLargeImageIndex != value)
 				{
 					defaultItemLargeImageIndex = value;
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}

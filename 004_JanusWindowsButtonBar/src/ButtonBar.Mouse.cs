@@ -84,9 +84,9 @@ namespace Janus.Windows.ButtonBar
 			this.a(graphics, bounds);
 		}
 
-		internal Brush s()
+		internal Brush GetSelectedItemBrush()
 		{
-			// The brush is created on first use at alpha 100 over the highlight colour. t()
+			// The brush is created on first use at alpha 100 over the highlight colour. ResetDragFeedback()
 			// disposes it.
 			if (customSelectedItemBrush == null)
 				customSelectedItemBrush = new SolidBrush(Color.FromArgb(100, SystemColors.Highlight));
@@ -96,7 +96,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// This resets all drag feedback once DoDragDrop returns.
 		/// </summary>
-		private void t()
+		private void ResetDragFeedback()
 		{
 			if (customSelectedItemBrush != null)
 			{
@@ -131,7 +131,7 @@ namespace Janus.Windows.ButtonBar
 				ControlPaint.FillReversibleRectangle(bounds, Color.Empty);
 			}
 			else
-				graphics.FillRectangle(this.s(), bounds);
+				graphics.FillRectangle(this.GetSelectedItemBrush(), bounds);
 			if (!ownsGraphics)
 				return;
 			graphics.Dispose();
@@ -179,23 +179,23 @@ namespace Janus.Windows.ButtonBar
 			}
 		}
 
-		private int c(int x, int y)
+		private int GetDragScrollEdge(int x, int y)
 		{
 			if (orientation == ButtonBarOrientation.Vertical)
 			{
 				// The far edge is tested first. The result is 2 within 10 px of the far edge when
 				// secondaryHelper can scroll, 1 within 10 px of the near edge when primaryHelper can scroll, and -1
 				// otherwise.
-				if (y + 10 >= clientArea.Bottom && secondaryHelper.c())
+				if (y + 10 >= clientArea.Bottom && secondaryHelper.IsButtonVisible())
 					return 2;
-				if (y - 10 <= clientArea.Top && primaryHelper.c())
+				if (y - 10 <= clientArea.Top && primaryHelper.IsButtonVisible())
 					return 1;
 			}
 			else
 			{
-				if (x + 10 >= clientArea.Right && secondaryHelper.c())
+				if (x + 10 >= clientArea.Right && secondaryHelper.IsButtonVisible())
 					return 2;
-				if (x - 10 <= clientArea.Left && primaryHelper.c())
+				if (x - 10 <= clientArea.Left && primaryHelper.IsButtonVisible())
 					return 1;
 			}
 			return -1;
@@ -266,7 +266,7 @@ namespace Janus.Windows.ButtonBar
 					autoScrollingDown = false;
 					dragTargetGroup = null;
 				}
-				int scrollDirection = c(point.X, point.Y);
+				int scrollDirection = GetDragScrollEdge(point.X, point.Y);
 				if (scrollDirection == 2)
 				{
 					if (!timer.Enabled)
@@ -406,7 +406,7 @@ namespace Janus.Windows.ButtonBar
 				this.a(null, (ButtonBarGroup)null);
 		}
 
-		private Boolean e(int x, int y)
+		private Boolean IsOutsideDragBox(int x, int y)
 		{
 			Size dragSize = SystemInformation.DragSize;
 			// This is a box twice the system drag size, centred on the press point. Both mouseDownPoint and
@@ -462,10 +462,10 @@ namespace Janus.Windows.ButtonBar
 		{
 			base.OnMouseLeave(e);
 			this.SetHotItem((ButtonBarItem)null);
-			g((ButtonBarGroup)null);
+			SetFocusedGroup((ButtonBarGroup)null);
 		}
 
-		private void a(String toolTipText)
+		private void ShowToolTip(String toolTipText)
 		{
 			Form form = null;
 			UIPermission permission = new UIPermission(UIPermissionWindow.AllWindows);
@@ -502,16 +502,16 @@ namespace Janus.Windows.ButtonBar
 			base.OnEnabledChanged(e);
 			if (Enabled)
 			{
-				secondaryHelper.a(secondaryHelper.c());
-				primaryHelper.a(primaryHelper.c());
+				secondaryHelper.SetButtonVisible(secondaryHelper.IsButtonVisible());
+				primaryHelper.SetButtonVisible(primaryHelper.IsButtonVisible());
 			}
 			else
 			{
 				// The scroll states are saved before both scroll controls are turned off.
-				secondaryButtonVisible = secondaryHelper.c();
-				primaryButtonVisible = primaryHelper.c();
-				secondaryHelper.a(false);
-				primaryHelper.a(false);
+				secondaryButtonVisible = secondaryHelper.IsButtonVisible();
+				primaryButtonVisible = primaryHelper.IsButtonVisible();
+				secondaryHelper.SetButtonVisible(false);
+				primaryHelper.SetButtonVisible(false);
 			}
 			ShowScrollButtons();
 		}
@@ -524,7 +524,7 @@ namespace Janus.Windows.ButtonBar
 			set { showToolTips = value; }
 		}
 
-		private void a(Cursor cursor)
+		private void SetCursor(Cursor cursor)
 		{
 			if (cursor == null)
 			{
@@ -552,17 +552,17 @@ namespace Janus.Windows.ButtonBar
 			if (e.Button == MouseButtons.Left && mouseDownPoint != Point.Empty && dragAppearance != DragMode.Manual)
 			{
 				Point cursorPosition = System.Windows.Forms.Cursor.Position;
-				if (this.e(cursorPosition.X, cursorPosition.Y))
+				if (this.IsOutsideDragBox(cursorPosition.X, cursorPosition.Y))
 				{
 					if (dragItem != null)
 					{
 						// DoDragDrop blocks until the drop ends. AllowDrop is forced on for the
-						// drag and restored afterwards, and t() clears the drag feedback in
+						// drag and restored afterwards, and ResetDragFeedback() clears the drag feedback in
 						// between.
 						bool allowDrop = AllowDrop;
 						PaintHelper.SetAllowDrop(this, true);
 						DoDragDrop(dragItem, DragDropEffects.All);
-						t();
+						ResetDragFeedback();
 						PaintHelper.SetAllowDrop(this, allowDrop);
 						mouseDownPoint = Point.Empty;
 						dragPending = false;
@@ -573,7 +573,7 @@ namespace Janus.Windows.ButtonBar
 						bool allowDrop = AllowDrop;
 						PaintHelper.SetAllowDrop(this, true);
 						DoDragDrop(dragGroup, DragDropEffects.All);
-						t();
+						ResetDragFeedback();
 						PaintHelper.SetAllowDrop(this, allowDrop);
 						mouseDownPoint = Point.Empty;
 						dragPending = false;
@@ -584,7 +584,7 @@ namespace Janus.Windows.ButtonBar
 			if (clientArea.Contains(e.X, e.Y))
 			{
 				ButtonBarItem item = this.GetItemAt(e.X, e.Y);
-				g((ButtonBarGroup)null);
+				SetFocusedGroup((ButtonBarGroup)null);
 				if (item != null)
 				{
 					// While the left button is held, only the pressed item reacts to hover.
@@ -592,13 +592,13 @@ namespace Janus.Windows.ButtonBar
 					{
 						if (item.Enabled && activeGroup.Enabled)
 						{
-							this.a(item.Cursor);
+							this.SetCursor(item.Cursor);
 							// The tooltip is rebuilt only when the hovered item changes, so a
 							// still mouse does not recreate it.
 							if (item.ToolTipText != String.Empty && toolTipItemIndex != item.Index)
 							{
 								toolTipItemIndex = item.Index;
-								this.a(item.ToolTipText);
+								this.ShowToolTip(item.ToolTipText);
 							}
 							else if (toolTipItemIndex != item.Index && toolTip != null)
 							{
@@ -612,7 +612,7 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 				}
-				this.a((Cursor)null);
+				this.SetCursor((Cursor)null);
 				if (toolTip != null)
 				{
 					toolTip.Dispose();
@@ -626,11 +626,11 @@ namespace Janus.Windows.ButtonBar
 			ButtonBarGroup group = this.GetGroupAt(e.X, e.Y);
 			if (group != null && (e.Button != MouseButtons.Left || Object.ReferenceEquals(group, dragGroup)) && group.Enabled)
 			{
-				this.a(group.Cursor);
+				this.SetCursor(group.Cursor);
 				if (group.ToolTipText != String.Empty && toolTipGroupIndex != group.Index)
 				{
 					toolTipGroupIndex = group.Index;
-					this.a(group.ToolTipText);
+					this.ShowToolTip(group.ToolTipText);
 				}
 				else if (toolTipGroupIndex != group.Index && toolTip != null)
 				{
@@ -639,11 +639,11 @@ namespace Janus.Windows.ButtonBar
 					toolTipItemIndex = -1;
 					toolTipGroupIndex = -1;
 				}
-				g(group);
+				SetFocusedGroup(group);
 			}
 			else
 			{
-				this.a((Cursor)null);
+				this.SetCursor((Cursor)null);
 				if (toolTip != null)
 				{
 					toolTip.Dispose();
@@ -651,7 +651,7 @@ namespace Janus.Windows.ButtonBar
 					toolTipItemIndex = -1;
 					toolTipGroupIndex = -1;
 				}
-				g((ButtonBarGroup)null);
+				SetFocusedGroup((ButtonBarGroup)null);
 			}
 			this.SetHotItem((ButtonBarItem)null);
 		}
@@ -785,7 +785,7 @@ namespace Janus.Windows.ButtonBar
 			return base.ProcessDialogKey(key);
 		}
 
-		private ButtonBarFormatStyle d(ButtonBarGroup group)
+		private ButtonBarFormatStyle GetGroupFormatStyle(ButtonBarGroup group)
 		{
 			// The call a() can hand back its receiver. An intermediate style is finished with d()
 			// only when it is not the style being returned.
@@ -799,7 +799,7 @@ namespace Janus.Windows.ButtonBar
 			return groupStyle;
 		}
 
-		private void a(Int32 delta)
+		private void ScrollByWheel(Int32 delta)
 		{
 			// Wheel input is ignored until the handle exists and the client area is non-empty.
 			// Negative steps scroll with secondaryHelper, and positive steps scroll with primaryHelper.
@@ -807,10 +807,10 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (delta < 0)
 				{
-					if (secondaryHelper != null && secondaryHelper.Visible && secondaryHelper.c())
+					if (secondaryHelper != null && secondaryHelper.Visible && secondaryHelper.IsButtonVisible())
 						Updationgroups();
 				}
-				else if (delta > 0 && primaryHelper != null && primaryHelper.Visible && primaryHelper.c())
+				else if (delta > 0 && primaryHelper != null && primaryHelper.Visible && primaryHelper.IsButtonVisible())
 					UpScroll();
 			}
 		}
@@ -824,7 +824,7 @@ namespace Janus.Windows.ButtonBar
 				// 0xFF880000 gives -120, then -1. A rotation under 120 gives 0, and the control
 				// does not scroll.
 				Int32 delta = (int)(long)msg.WParam / 65536 / 120;
-				this.a(delta);
+				this.ScrollByWheel(delta);
 				return;
 			}
 			base.WndProc(ref msg);
@@ -833,7 +833,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnFontChanged(EventArgs e)
 		{
 			base.OnFontChanged(e);
-			this.a(false);
+			this.RefreshLayout(false);
 		}
 
 		protected override void OnMouseDown(MouseEventArgs e)
@@ -872,7 +872,7 @@ namespace Janus.Windows.ButtonBar
 			}
 		}
 
-		internal Boolean a(OwnerDrawnArea area)
+		internal Boolean IsOwnerDrawnArea(OwnerDrawnArea area)
 		{
 			if ((ownerDrawnArea & area) != OwnerDrawnArea.None)
 				return true;
@@ -903,14 +903,14 @@ namespace Janus.Windows.ButtonBar
 					// Layout is rebuilt only when the Holders bit changes. Other theme bits need
 					// just a repaint.
 					if ((themedAreas & ThemedArea.Holders) != (value & ThemedArea.Holders))
-						this.a(false);
+						this.RefreshLayout(false);
 					themedAreas = value;
 					Invalidate();
 				}
 			}
 		}
 
-		internal Boolean a(Int64 startTicks)
+		internal Boolean ElapsedTime(Int64 startTicks)
 		{
 			Int64 elapsed = DateTime.Now.Ticks - startTicks;
 			// A tick is 100 ns, so 150000 ticks is 15 ms.
@@ -992,7 +992,7 @@ namespace Janus.Windows.ButtonBar
 			}
 		}
 
-		internal void d(ButtonBarItem item)
+		internal void FireItemClick(ButtonBarItem item)
 		{
 			ItemEventArgs itemArgs = new ItemEventArgs(item);
 			OnItemClick(itemArgs);
@@ -1005,19 +1005,19 @@ namespace Janus.Windows.ButtonBar
 			get { return groups; }
 		}
 
-		internal void a(ButtonBarGroupCollection groups)
+		internal void SetGroups(ButtonBarGroupCollection groups)
 		{
 			groups = groups;
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 
-		internal void v()
+		internal void InvalidateGroupsBackground()
 		{
 			groupsBackgroundPainted = false;
 			Invalidate();
 		}
 
-		internal void f(ButtonBarGroup group)
+		internal void UpdateGroupContainer(ButtonBarGroup group)
 		{
 			if (!group.Container)
 			{
@@ -1048,10 +1048,10 @@ namespace Janus.Windows.ButtonBar
 				group.ContainerControl.currentGroup = group;
 				group.ContainerControl.bar = this;
 			}
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 
-		internal void a(Boolean resetItem)
+		internal void RefreshLayout(Boolean resetItem)
 		{
 			this.SetHotItem((ButtonBarItem)null);
 			if (resetItem)
@@ -1103,12 +1103,12 @@ namespace Janus.Windows.ButtonBar
 			FlatBorderColor = SystemColors.ControlDark;
 		}
 
-		private ButtonBarGroup x()
+		private ButtonBarGroup GetFocusedGroup()
 		{
 			return focusedGroup;
 		}
 
-		private void g(ButtonBarGroup group)
+		private void SetFocusedGroup(ButtonBarGroup group)
 		{
 			if (!Object.ReferenceEquals(focusedGroup, group))
 			{
@@ -1162,10 +1162,10 @@ namespace Janus.Windows.ButtonBar
 		{
 			SelectedGroup = group;
 			firstVisibleItem = null;
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 
-		private ButtonBarItem y()
+		private ButtonBarItem GetHoverItem()
 		{
 			return hoverItem;
 		}

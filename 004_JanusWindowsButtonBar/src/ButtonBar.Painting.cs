@@ -129,7 +129,7 @@ namespace Janus.Windows.ButtonBar
 					if (activeGroup != null && !activeGroup.Visible)
 						this.SetGroupVisible(activeGroup, false);
 					
-					this.a(true);
+					this.RefreshLayout(true);
 				}
 			}
 		}
@@ -160,7 +160,7 @@ namespace Janus.Windows.ButtonBar
 					if (gradientBrush != null) {
 						gradientBrush.UpdateTheme(value);
 					}
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}
@@ -200,7 +200,7 @@ namespace Janus.Windows.ButtonBar
 					if (gradientBrush != null) {
 						gradientBrush.UpdateTheme(value);
 					}
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}		
@@ -249,7 +249,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			if (enableThemes != newEnableThemes) {
 				enableThemes = newEnableThemes;
-				this.a(false);
+				this.RefreshLayout(false);
 			}
 		}
 
@@ -320,7 +320,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Point point = PointToClient(Cursor.Position);
 			if (ClientRectangle.Contains(point) && !clientArea.Contains(point))
-				g(this.GetGroupAt(point.X, point.Y));
+				SetFocusedGroup(this.GetGroupAt(point.X, point.Y));
 		}
 
 		/// <summary>
@@ -348,7 +348,7 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnResize(EventArgs e)
 		{
 			base.OnResize(e);
-			this.a(false);
+			this.RefreshLayout(false);
 			// Forces the resized layout to paint immediately instead of waiting for the message
 			// queue.
 			Update();
@@ -387,7 +387,7 @@ namespace Janus.Windows.ButtonBar
 					// changes.
 					this.groupHeaderPainter.UpdateTheme(orientation);
 					this.gradientBrush.UpdateTheme(orientation);
-					this.a(true);
+					this.RefreshLayout(true);
 				}
 			}
 		}
@@ -453,7 +453,7 @@ namespace Janus.Windows.ButtonBar
 				if (customSmallImageSize != value)
 				{
 					customSmallImageSize = value;
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}
@@ -496,7 +496,7 @@ namespace Janus.Windows.ButtonBar
 				if (largeImageSize != value)
 				{
 					largeImageSize = value;
-					this.a(false);
+					this.RefreshLayout(false);
 				}
 			}
 		}

@@ -22,7 +22,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			// Every value is read under the key SerializeLayout writes it with, and a missing one
 			// takes the value SerializeLayout compares against. Most go straight into backing
-			// fields without running property setters; the single a(true) at the end brings the
+			// fields without running property setters; the single RefreshLayout(true) at the end brings the
 			// display up to date. BackColor, VisualStyle, BackgroundImage, Font and
 			// ScrollLocation go through their properties.
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"),typeof(Color),SystemColors.Control);
@@ -81,7 +81,7 @@ namespace Janus.Windows.ButtonBar
 			this.showToolTips = (bool)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒼᓑᓘᓠᒽᓘᓘᓕᒽᓒᓙᓜ"),typeof(bool),true);
 			this.themedAreas = (ThemedArea)JanusLayoutReader.GetPropertyValue(reader,global::b.a("ᒽᓑᓎᓖᓎᓍᒪᓛᓎᓊᓜ"),typeof(ThemedArea),ThemedArea.All);
 			// Runs once, after every field has been read.
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 		#endregion
 		/// <summary>
@@ -173,7 +173,7 @@ namespace Janus.Windows.ButtonBar
 			// header color when they are constructed. These fields must therefore be set before
 			// that point.
 			this.InitializeDefaults();
-			this.a(true);
+			this.RefreshLayout(true);
 			this.previousSelItem = null;
 			this.previousSelRect = Rectangle.Empty;
 			this.primaryHelper = new ScrollButton(this, -1, this.orientation, this.GroupAppearance, this.borderStyle, this.headerBackColor ,this.internalImageList);
@@ -388,7 +388,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			// Runs for every style, after the style-specific settings.
 			this.GroupsBackgroundFormatStyle.ApplyButtonBarStyle(style);
-			this.a(false);
+			this.RefreshLayout(false);
 		}
 
 		/// <summary>
@@ -431,8 +431,8 @@ namespace Janus.Windows.ButtonBar
 		#region SetVisualStudioStyle
 
 		/// <summary>
-		/// The only style method that also calls a(true) itself, before the caller's
-		/// a(false).
+		/// The only style method that also calls RefreshLayout(true) itself, before the caller's
+		/// RefreshLayout(false).
 		/// </summary>
 		private void SetVisualStudioStyle()
 		{
@@ -444,7 +444,7 @@ namespace Janus.Windows.ButtonBar
 			this.selectionArea = SelectionArea.FullItem;
 			this.SelectedItemFormatStyle.ApplyButtonBarStyle(ButtonBarStyle.VisualStudio);
 			this.selectIndexOnMouseMove = false;
-			this.a(true);
+			this.RefreshLayout(true);
 		}
 		#endregion
 		#region SetOutlookExpressStyle

@@ -235,7 +235,7 @@ namespace Janus.Windows.ButtonBar
 			bool handled = false;
 			// When true, each header is first offered to DrawButtonBarArea handlers. Default
 			// painting runs only while handled is false.
-			bool onlyHandleOwnerDrawnArea = a(OwnerDrawnArea.GroupHeader);
+			bool onlyHandleOwnerDrawnArea = IsOwnerDrawnArea(OwnerDrawnArea.GroupHeader);
 
 			ButtonBarFormatStyle r4 = style.Merge(groupsFormatStyle);
 
@@ -295,10 +295,10 @@ namespace Janus.Windows.ButtonBar
 			bool handled = false;
 
 			//Check if the control has OwnerDraw for the Background Area
-			onlyHandleOwnerDrawnBackground = a(OwnerDrawnArea.GroupBackground);
+			onlyHandleOwnerDrawnBackground = IsOwnerDrawnArea(OwnerDrawnArea.GroupBackground);
 
 			//Check if the control has OwnerDraw for the Items Area
-			onlyHandleOwnerDrawnItems = a(OwnerDrawnArea.Items);
+			onlyHandleOwnerDrawnItems = IsOwnerDrawnArea(OwnerDrawnArea.Items);
 
 			//Styles
 			ButtonBarFormatStyle groupStyle = style.Merge(groupsBackgroundFormatStyle);
@@ -554,8 +554,8 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (clientArea.Height <= 0)
 				{
-					primaryHelper.a(false);
-					secondaryHelper.a(false);
+					primaryHelper.SetButtonVisible(false);
+					secondaryHelper.SetButtonVisible(false);
 				}
 				else
 				{
@@ -564,11 +564,11 @@ namespace Janus.Windows.ButtonBar
 					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.Index == firstItem.Index &&
 						firstVisibleItem.Boundaries.Top >= clientArea.Top))
 					{
-						primaryHelper.a(false);
+						primaryHelper.SetButtonVisible(false);
 					}
 					else
 					{
-						primaryHelper.a(true);
+						primaryHelper.SetButtonVisible(true);
 					}
 
 					if (activeGroup != null && lastItem != null)
@@ -580,7 +580,7 @@ namespace Janus.Windows.ButtonBar
 							//for Large icons
 							if (firstVisibleItem == null)
 							{
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 								// The return leaves primaryHelper as already set above. Only secondaryHelper is forced
 								// off.
 								return;
@@ -590,22 +590,22 @@ namespace Janus.Windows.ButtonBar
 							// item's text bottom decides. The button is also hidden when firstVisibleItem is
 							// already the last item.
 							if (lastItem.TextBounds.Bottom <= clientArea.Bottom || firstVisibleItem.Index == lastItem.Index)
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 							else
-								secondaryHelper.a(true);
+								secondaryHelper.SetButtonVisible(true);
 						}
 						else
 						{
 							//for Small Icons
 							if (lastItem.Boundaries.Bottom <= clientArea.Bottom)
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 							else
-								secondaryHelper.a(true);
+								secondaryHelper.SetButtonVisible(true);
 						}
 					}
 					else
 					{
-						secondaryHelper.a(false);
+						secondaryHelper.SetButtonVisible(false);
 					}
 				}
 			}
@@ -613,8 +613,8 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (clientArea.Width <= 0)
 				{
-					primaryHelper.a(false);
-					secondaryHelper.a(false);
+					primaryHelper.SetButtonVisible(false);
+					secondaryHelper.SetButtonVisible(false);
 				}
 				else
 				{
@@ -622,11 +622,11 @@ namespace Janus.Windows.ButtonBar
 					//show the Left Button
 					if (firstVisibleItem == null || firstItem == null || (firstVisibleItem.Index == firstItem.Index && firstVisibleItem.Boundaries.Left >= clientArea.Left))
 					{
-						primaryHelper.a(false);
+						primaryHelper.SetButtonVisible(false);
 					}
 					else
 					{
-						primaryHelper.a(true);
+						primaryHelper.SetButtonVisible(true);
 					}
 
 					if (activeGroup != null && activeGroup.Items.Count > 0)
@@ -640,29 +640,29 @@ namespace Janus.Windows.ButtonBar
 							// 100, then 105 > 100, so the right button can still show.
 							if (lastItem.Boundaries.Right + 10 <= clientArea.Right || this.firstVisibleItem == lastItem)
 							{
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 							}
 							else if (this.firstVisibleItem == null)
 							{
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 							}
 							else if (lastItem.Boundaries.Left != this.firstVisibleItem.Boundaries.Left)
 							{
-								secondaryHelper.a(true);
+								secondaryHelper.SetButtonVisible(true);
 							}
 							else
 							{
-								secondaryHelper.a(false);
+								secondaryHelper.SetButtonVisible(false);
 							}
 						}
 						else
 						{
-							secondaryHelper.a(false);
+							secondaryHelper.SetButtonVisible(false);
 						}
 					}
 					else
 					{
-						secondaryHelper.a(false);
+						secondaryHelper.SetButtonVisible(false);
 					}
 				}
 			}
@@ -708,7 +708,7 @@ namespace Janus.Windows.ButtonBar
 			// never runs.
 			if (ca == ThemedArea.Border)
 			{
-				a(false);
+				RefreshLayout(false);
 				return;
 			}
 
@@ -722,7 +722,7 @@ namespace Janus.Windows.ButtonBar
 				case ThemedArea.Groups:
 					a(GroupsFormatStyle, vs);
 					a(HoverGroupFormatStyle, vs);
-					a(false);
+					RefreshLayout(false);
 					break;
 
 				case ThemedArea.Items:
@@ -732,7 +732,7 @@ namespace Janus.Windows.ButtonBar
 					break;
 
 				case ThemedArea.Border:
-					a(false);
+					RefreshLayout(false);
 					break;
 			}
 		}
@@ -934,7 +934,7 @@ namespace Janus.Windows.ButtonBar
 				if (selectionArea != value)
 				{
 					selectionArea = value;
-					v();
+					InvalidateGroupsBackground();
 				}
 			}
 		}
@@ -1028,7 +1028,7 @@ namespace Janus.Windows.ButtonBar
 						hoverGroupFormatStyle.ApplyButtonBarStyle(style);
 					}
 
-					a(false);
+					RefreshLayout(false);
 				}
 			}
 		}

@@ -80,7 +80,7 @@ namespace Janus.Windows.ButtonBar
             bool handled = false;
             if (this.bar != null)
             {
-                if (this.bar.a(OwnerDrawnArea.GroupBackground))
+                if (this.bar.IsOwnerDrawnArea(OwnerDrawnArea.GroupBackground))
                 {
                     DrawButtonBarAreaEventArgs args = new DrawButtonBarAreaEventArgs(
                         e.Graphics, this.bar, ButtonBarArea.GroupBackground,
@@ -99,7 +99,7 @@ namespace Janus.Windows.ButtonBar
             if (this.currentGroup != null && this.currentGroup.Container)
             {
                 this.currentGroup.Container = false;
-                this.bar.a(true);
+                this.bar.RefreshLayout(true);
             }
             // If focus is inside this panel, the bar's focus flags are cleared so none point into
             // a disposed control.

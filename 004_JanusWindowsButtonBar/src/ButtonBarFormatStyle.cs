@@ -957,7 +957,7 @@ namespace Janus.Windows.ButtonBar
 		private void RefreshLayout()
 		{
 			if (this.ButtonBar != null && notifyOwner)
-				this.ButtonBar.a(false);
+				this.ButtonBar.RefreshLayout(false);
 		}
 
 		/// <summary>

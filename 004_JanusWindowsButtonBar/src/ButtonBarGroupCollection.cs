@@ -78,7 +78,7 @@ namespace Janus.Windows.ButtonBar
 		internal void a(ButtonBarGroup group)
 		{
 			if (buttonBar != null)
-				buttonBar.f(group);
+				buttonBar.UpdateGroupContainer(group);
 		}
 
 		/// <summary>
@@ -87,7 +87,7 @@ namespace Janus.Windows.ButtonBar
 		internal void b()
 		{
 			if (buttonBar != null)
-				buttonBar.a(false);
+				buttonBar.RefreshLayout(false);
 		}
 
 		/// <summary>
@@ -96,7 +96,7 @@ namespace Janus.Windows.ButtonBar
 		internal void c()
 		{
 			if (buttonBar != null)
-				buttonBar.a(false);
+				buttonBar.RefreshLayout(false);
 		}
 
 		/// <summary>
@@ -137,7 +137,7 @@ namespace Janus.Windows.ButtonBar
 			if (buttonBar == null || !raiseEvents)
 				return;
 			if (group.Container)
-				buttonBar.f(group);
+				buttonBar.UpdateGroupContainer(group);
 			buttonBar.SetGroupVisible(group, group.Visible);
 		}
 
@@ -157,7 +157,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 			if (buttonBar.SelectedGroup == group)
 				buttonBar.SelectedGroup = Count > 0 ? this[0] : null;
-			buttonBar.a(true);
+			buttonBar.RefreshLayout(true);
 		}
 
 		protected override void OnClear()
@@ -171,7 +171,7 @@ namespace Janus.Windows.ButtonBar
 			if (buttonBar != null)
 			{
 				buttonBar.SelectedGroup = null;
-				buttonBar.a(true);
+				buttonBar.RefreshLayout(true);
 			}
 		}
 

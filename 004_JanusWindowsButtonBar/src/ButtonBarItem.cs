@@ -102,7 +102,7 @@ namespace Janus.Windows.ButtonBar
         public void InvokeOnClick()
         {
             if (ButtonBar != null)
-                ButtonBar.d(this);
+                ButtonBar.FireItemClick(this);
         }
 
         /// <summary>
@@ -739,7 +739,7 @@ namespace Janus.Windows.ButtonBar
             if (formatStyle.ShouldSerialize())
             {
                 formatStyle.Reset();
-                ButtonBar.a(false);
+                ButtonBar.RefreshLayout(false);
             }
         }
 		#endregion

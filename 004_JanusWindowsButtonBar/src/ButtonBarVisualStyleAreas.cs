@@ -61,7 +61,7 @@ namespace Janus.Windows.ButtonBar
 		private void Changed()
 		{
 			if (buttonBar != null)
-				buttonBar.a(false);
+				buttonBar.RefreshLayout(false);
 		}
 
 		string IJanusXmlLayoutsSupport.Identifier

@@ -61,22 +61,22 @@ namespace Janus.Windows.ButtonBar
 			}
 		}
 
-		internal void a(ButtonBarFormatStyle style)
+		internal void SetFormatStyle(ButtonBarFormatStyle style)
 		{
 			FormatStyle = style;
 		}
 
-		internal ButtonBarFormatStyle g()
+		internal ButtonBarFormatStyle GetFormatStyle()
 		{
 			return formatStyle;
 		}
 
-		internal void a(bool visible)
+		internal void SetButtonVisible(bool visible)
 		{
 			ButtonVisible = visible;
 		}
 
-		internal bool c()
+		internal bool IsButtonVisible()
 		{
 			return buttonVisible;
 		}

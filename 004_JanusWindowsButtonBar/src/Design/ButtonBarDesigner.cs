@@ -229,11 +229,11 @@ namespace Janus.Windows.ButtonBar.Design
 					// can never break the designer.
 					try
 					{
-						if(buttonBar.secondaryHelper.Bounds.Contains(mousePoint) && buttonBar.secondaryHelper.c())
+						if(buttonBar.secondaryHelper.Bounds.Contains(mousePoint) && buttonBar.secondaryHelper.IsButtonVisible())
 						{
 							buttonBar.Updationgroups();
 						}
-						if(buttonBar.primaryHelper.Bounds.Contains(mousePoint) && buttonBar.primaryHelper.c())
+						if(buttonBar.primaryHelper.Bounds.Contains(mousePoint) && buttonBar.primaryHelper.IsButtonVisible())
 						{
 							buttonBar.UpScroll();
 						}
