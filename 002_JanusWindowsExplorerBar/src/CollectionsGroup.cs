@@ -65,8 +65,8 @@ namespace Janus.Windows.ExplorerBar
 				// are read, so anything it does while deserializing already sees it as a member at
 				// its final position.
 				this.List.Add(group);
-				group.ls = this;
-				group.mc = index;
+				group.collection = this;
+				group.index = index;
 				index++;
 				pv.DeserializeObject( group);
 				pv = info["Group" + index];
@@ -129,17 +129,17 @@ namespace Janus.Windows.ExplorerBar
 		{
 			// A group can belong to only one collection at a time; it must be removed from its
 			// current one first.
-			if (group.ls != null)
+			if (group.collection != null)
 				throw new InvalidOperationException();
 			
 			// Groups from the insert point to the end move up by one so each stored index keeps
 			// matching the list position.
 			for (int i = index; i < base.Count; i++)
-				this[i].mc++;
-			group.mc = index;
+				this[i].index++;
+			group.index = index;
 
 			List.Insert(index, group);
-			group.ls = this;
+			group.collection = this;
 
 			SetIndex();
 		}
@@ -166,7 +166,7 @@ namespace Janus.Windows.ExplorerBar
 			if (parent != null)
 				parent.ToggleGroupExpanded(group);
 			else
-				group.c(!group.Expanded);
+				group.SetExpanded(!group.Expanded);
 		}
 		internal void InvalidateDraw()
 		{
@@ -190,13 +190,13 @@ namespace Janus.Windows.ExplorerBar
 		/// <param name="group">The <see cref="ExplorerBarGroup"/> to add.</param>
 		public void Add(ExplorerBarGroup group)
 		{
-			if (group.ls != null) 
+			if (group.collection != null) 
 				throw new InvalidOperationException();
 
 			// The new index is the count before adding, so it equals the position the group takes
 			// at the end of the list.
-			group.mc = Count;
-			group.ls = this;			
+			group.index = Count;
+			group.collection = this;			
 
 			this.List.Add(group);
 
@@ -223,9 +223,9 @@ namespace Janus.Windows.ExplorerBar
 			if (List.Contains(group))
 			{
 				// Groups after the removed one move down by one; this runs before the removal,
-				// while group.mc still holds the old position.
-				for (int i = group.mc+1; i < base.Count; i++)
-					this[i].mc--;
+				// while group.index still holds the old position.
+				for (int i = group.index+1; i < base.Count; i++)
+					this[i].index--;
 
 				base.List.Remove(group);
 				// Clearing the Container flag is skipped while RemoveWithoutCheck is emptying the
@@ -233,7 +233,7 @@ namespace Janus.Windows.ExplorerBar
 				if (enableBroadCatSet)
 					group.Container = false;
 
-				group.ls = null;
+				group.collection = null;
 				SetIndex();
 			}
 		}
@@ -276,16 +276,16 @@ namespace Janus.Windows.ExplorerBar
 			}
 			// The two groups trade places: for a group at 3 moved to 1, the group at 1 goes to 3
 			// and all others stay where they are.
-			int oldIndex = group.mc;
+			int oldIndex = group.index;
 			ExplorerBarGroup groupAt = (ExplorerBarGroup)this.List[index];
 
 			List.RemoveAt(index);
 			List.Insert(index, group);
-			group.mc = index;
+			group.index = index;
 
 			this.List.RemoveAt(oldIndex);
 			this.List.Insert(oldIndex, groupAt);
-			groupAt.mc = oldIndex;
+			groupAt.index = oldIndex;
 			SetIndex();
 		}
 		protected override void OnClear()
@@ -294,7 +294,7 @@ namespace Janus.Windows.ExplorerBar
 			{
 				if (enableBroadCatSet)
 					group.Container = false;
-				group.ls = null;
+				group.collection = null;
 			}
 		}
 		/// <summary>

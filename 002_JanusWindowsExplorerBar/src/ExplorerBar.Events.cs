@@ -262,7 +262,7 @@ namespace Janus.Windows.ExplorerBar
             if (!ce.Cancel)
             {
                 GroupEventArgs ge = new GroupEventArgs(group);
-                group.c(expand);
+                group.SetExpanded(expand);
                 if (effect != Effect.None && !DesignMode && !containersLaidOut && !spanningGroups)
                 {
                     if (group.Items.Count > 0)

@@ -260,7 +260,7 @@ namespace Janus.Windows.ExplorerBar
         {
             if (group != null && group.Container)
             {
-                group.lw = null;
+                group.containerControl = null;
                 group.Container = false;
                 owner.AddContainer(group);
                 owner.Update();

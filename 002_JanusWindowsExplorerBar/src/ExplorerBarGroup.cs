@@ -20,13 +20,13 @@ namespace Janus.Windows.ExplorerBar
 	{
 		#region Private Members
 
-		internal int mc;
+		internal int index;
 		private int columnSpan = 1;
-		internal ExplorerBarGroupCollection ls=null;
-		internal bool lt = false;
+		internal ExplorerBarGroupCollection collection=null;
+		internal bool container = false;
 		private int headerHeight = -1;
 		private int containerHeight = -1;
-		internal ExplorerBarContainerControl lw=null;
+		internal ExplorerBarContainerControl containerControl=null;
 		private object tag=null;
 		private Icon icon= null;
 		private Rectangle imageBounds = Rectangle.Empty;
@@ -60,7 +60,7 @@ namespace Janus.Windows.ExplorerBar
 		private Image backgroundImage = null;
 		private ImageDrawMode backgroundImageDrawMode = ImageDrawMode.Stretched;
 		private Rectangle containerBounds;
-		internal bool nb = true;
+		internal bool expanded = true;
 		private bool showGroupCaption = true;
 		private ExplorerBarWatermarkImage watermarkImage;
 		internal int k = 1;
@@ -123,7 +123,7 @@ namespace Janus.Windows.ExplorerBar
 			this.enabled = (bool)JanusLayoutReader.GetPropertyValue(info, "Enabled", typeof(bool), true);
 			this.expandable = (bool)JanusLayoutReader.GetPropertyValue(info, "Expandable", typeof(bool), true);
 			this.buttonAlignment = (ButtonAlignment)JanusLayoutReader.GetPropertyValue(info, "ButtonAlignment", typeof(ButtonAlignment), ButtonAlignment.Right);
-			this.nb = (bool)JanusLayoutReader.GetPropertyValue(info, "Expanded", typeof(bool), true);
+			this.expanded = (bool)JanusLayoutReader.GetPropertyValue(info, "Expanded", typeof(bool), true);
 			this.focusImageIndex = (int)JanusLayoutReader.GetPropertyValue(info, "FocusImageIndex", typeof(int), -1);
 			// The style is read through the FormatStyle getter, which creates it on first use.
 			this.DeserializeFormatStyle(info, "FormatStyle", this.FormatStyle);
@@ -203,8 +203,8 @@ namespace Janus.Windows.ExplorerBar
 				info.AddValue("BackgroundImageDrawMode", backgroundImageDrawMode);
 			if (columnSpan != 1)
 				info.AddValue("ColumnSpan", columnSpan);
-			if (lt)
-				info.AddValue("Container", lt);
+			if (container)
+				info.AddValue("Container", container);
 			if (containerHeight != -1)
 				info.AddValue("ContainerHeight", containerHeight);
 			if (cursor != null)
@@ -217,8 +217,8 @@ namespace Janus.Windows.ExplorerBar
 				info.AddValue("Expandable", expandable);
 			if (buttonAlignment != ButtonAlignment.Right)
 				info.AddValue("ButtonAlignment", buttonAlignment);
-			if (!nb)
-				info.AddValue("Expanded", nb);
+			if (!expanded)
+				info.AddValue("Expanded", expanded);
 			if (focusImageIndex != -1)
 				info.AddValue("FocusImageIndex", focusImageIndex);
 			if (this.ShouldSerializeFormatStyle ())
@@ -297,25 +297,25 @@ namespace Janus.Windows.ExplorerBar
 					if (value < 1)
 						throw new InvalidOperationException();
 					this.columnSpan = value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
 
-		internal void sc()
+		internal void RefreshLayout()
 		{
 			// A layout pass is requested only when the group is in a collection that is attached
 			// to a bar. Until then the setters only store their values.
-			if (ls!=null && ls.Owner!=null)
-				ls.SetIndex();
+			if (collection!=null && collection.Owner!=null)
+				collection.SetIndex();
 		}
 
-		internal void sf()
+		internal void InvalidateDraw()
 		{
-			// Only the owning collection is checked here; unlike sc, this does not need an
+			// Only the owning collection is checked here; unlike RefreshLayout, this does not need an
 			// attached bar.
-			if (ls!=null)
-				ls.InvalidateDraw();
+			if (collection!=null)
+				collection.InvalidateDraw();
 		}
 
 		/// <summary>
@@ -324,16 +324,16 @@ namespace Janus.Windows.ExplorerBar
 		[DefaultValue(false)]
 		public bool Container
 		{
-			get { return this.lt;}
+			get { return this.container;}
 			set
 			{
-				if (this.lt != value)
+				if (this.container != value)
 				{
-					this.lt = value;
+					this.container = value;
 					// Switching container mode is passed to the owning collection. Without a
 					// collection, only the flag changes.
-					if (this.ls != null)
-						ls.OnAddContainerGroup(this);
+					if (this.collection != null)
+						collection.OnAddContainerGroup(this);
 				}
 			}
 		}
@@ -352,7 +352,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.headerHeight != value)
 				{
 					this.headerHeight = value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -373,8 +373,8 @@ namespace Janus.Windows.ExplorerBar
 					this.containerHeight = value;
 					// The container height affects layout only for a container group, so no layout
 					// pass is requested otherwise.
-					if (this.lt)
-						this.sc();
+					if (this.container)
+						this.RefreshLayout();
 				}
 			}
 		}
@@ -385,24 +385,24 @@ namespace Janus.Windows.ExplorerBar
 		[DefaultValue(null)]
 		public ExplorerBarContainerControl ContainerControl
 		{
-			get {return this.lw;}
+			get {return this.containerControl;}
 			set
 			{
-				if (value != this.lw)
+				if (value != this.containerControl)
 				{
 					// Clearing the control of a container group also turns off Container first, so
 					// the group is never left as a container with nothing to show.
-					if (this.lt && value == null)
+					if (this.container && value == null)
 						this.Container = false;
-					this.lw=value;
+					this.containerControl=value;
 					// The control is linked to the bar and to this group only when the group
 					// already has a collection; otherwise that link is not made here.
-					if (this.ls!=null && this.lw!=null)
+					if (this.collection!=null && this.containerControl!=null)
 					{
-						lw.owner = ls.Owner;
-						lw.group = this;
+						containerControl.owner = collection.Owner;
+						containerControl.group = this;
 					}
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -433,7 +433,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.icon!=value)
 				{
 					this.icon=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -468,7 +468,7 @@ namespace Janus.Windows.ExplorerBar
 		public int Index
 		{
 			// Kept by the owning collection; this group never writes it.
-			get { return this.mc; }
+			get { return this.index; }
 		}
 
 		/// <summary>
@@ -500,7 +500,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.textAlignment != value)
 				{
 					this.textAlignment=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -521,7 +521,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.imageAlignment != value)
 				{
 					this.imageAlignment=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -542,9 +542,9 @@ namespace Janus.Windows.ExplorerBar
 					this.enabled=value;
 					// The hosted control follows the group's Enabled and Visible values, but only
 					// when these properties change.
-					if (lw != null)
-						lw.Enabled = value;
-					this.sf();
+					if (containerControl != null)
+						containerControl.Enabled = value;
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -563,15 +563,15 @@ namespace Janus.Windows.ExplorerBar
 				if (this.visible != value)
 				{
 					this.visible=value;
-					if (lw != null)
-						lw.Visible = value;
-					this.sc();
+					if (containerControl != null)
+						containerControl.Visible = value;
+					this.RefreshLayout();
 					
 				}
 			}
 		}
 
-		internal Color sd ()
+		internal Color GetBackColor ()
 		{
 			// An empty back color means it was not set: the bar's back color is used, or
 			// SystemColors.Control when the group is not yet in a bar.
@@ -709,7 +709,7 @@ namespace Janus.Windows.ExplorerBar
 					this.buttonAlignment=value;
 					// The header is laid out again before the redraw.
 					LayoutHeader();
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -742,7 +742,7 @@ namespace Janus.Windows.ExplorerBar
 					// Clearing the header bounds makes the next layout measure the header again,
 					// because the header buttons have changed.
 					this.headerBounds = Rectangle.Empty;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -760,7 +760,7 @@ namespace Janus.Windows.ExplorerBar
 				if (collapsedButtonImageIndex != value)
 				{
 					collapsedButtonImageIndex = value;
-					sf();
+					InvalidateDraw();
 				}
 			}
 		}
@@ -778,7 +778,7 @@ namespace Janus.Windows.ExplorerBar
 				if (expandButtonImageIndex != value)
 				{
 					expandButtonImageIndex = value;
-					sf();
+					InvalidateDraw();
 				}
 			}
 		}
@@ -799,7 +799,7 @@ namespace Janus.Windows.ExplorerBar
 					// As with Expandable, the header is measured again because a button was added
 					// or removed.
 					headerBounds = Rectangle.Empty;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -834,15 +834,15 @@ namespace Janus.Windows.ExplorerBar
 			}
 		}
 
-		internal ExplorerBarGroup se()
+		internal ExplorerBarGroup Clone()
 		{
 			// MemberwiseClone copies every field, so the copy would share the item collection and
 			// owner with this group. It gets its own empty item collection bound to the copy, with
 			// no owning collection, while the hosted control reference stays shared.
 			ExplorerBarGroup l = (ExplorerBarGroup)this.MemberwiseClone();
 			l.items=new ExplorerBarItemCollection(l);
-			l.ls = null;
-			l.lw = this.lw;
+			l.collection = null;
+			l.containerControl = this.containerControl;
 			return l;
 		}
 
@@ -852,7 +852,7 @@ namespace Janus.Windows.ExplorerBar
 			set
 			{
 				this.containerBounds=value;
-				if (this.lw != null)
+				if (this.containerControl != null)
 				{
 					Rectangle r = value;
 					// When the bar reports true for this group, the hosted control is inset by one
@@ -867,7 +867,7 @@ namespace Janus.Windows.ExplorerBar
 					// An empty rectangle is still stored for the group, but the hosted control
 					// keeps its previous bounds.
 					if (!value.IsEmpty)
-						lw.Bounds = r;
+						containerControl.Bounds = r;
 				}
 			}
 		}
@@ -898,7 +898,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.image != value)
 				{
 					this.image=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -918,7 +918,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.focusImageIndex!=value)
 				{
 					this.focusImageIndex=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -938,7 +938,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.disabledImageIndex!=value)
 				{
 					this.disabledImageIndex=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -958,7 +958,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.imageIndex!=value)
 				{
 					this.imageIndex=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -976,7 +976,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.showGroupBorder != value)
 				{
 					this.showGroupBorder=value;
-					this.sc();
+					this.RefreshLayout();
 				}
 			}
 		}
@@ -1025,7 +1025,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.text != value)
 				{
 					this.text=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -1064,7 +1064,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.specialGroup != value)
 				{
 					this.specialGroup=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -1083,7 +1083,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.backgroundImage != value)
 				{
 					this.backgroundImage=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -1101,7 +1101,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.backgroundImageDrawMode != value)
 				{
 					this.backgroundImageDrawMode=value;
-					this.sf();
+					this.InvalidateDraw();
 				}
 			}
 		}
@@ -1113,7 +1113,7 @@ namespace Janus.Windows.ExplorerBar
 		public ExplorerBar ExplorerBar
 		{
 			// Null while the group is not in a collection, or when its collection has no bar.
-			get { return this.ls==null?null:this.ls.Owner;}
+			get { return this.collection==null?null:this.collection.Owner;}
 		}
 
 		/// <summary>
@@ -1150,18 +1150,18 @@ namespace Janus.Windows.ExplorerBar
 		[Description("Indicates whether the ExplorerBarGroup is expanded.")]
 		public bool Expanded
 		{
-			get { return this.nb;}
+			get { return this.expanded;}
 			set
 			{
-				if (this.nb != value)
+				if (this.expanded != value)
 				{
 					// Once the group belongs to a collection, the collection makes the change and
 					// this setter does not write the field itself. Without a collection, the value
 					// is stored directly.
-					if (this.ls!=null)
-						ls.ToggleExpanded(this);
+					if (this.collection!=null)
+						collection.ToggleExpanded(this);
 					else
-						this.nb = value;
+						this.expanded = value;
 				}
 			}
 		}
@@ -1170,9 +1170,9 @@ namespace Janus.Windows.ExplorerBar
 		/// Sets the expanded flag with no notification or layout; the owning collection uses it
 		/// when it applies an expand or collapse.
 		/// </summary>
-		internal void c(bool l)
+		internal void SetExpanded(bool l)
 		{
-			this.nb=l;
+			this.expanded=l;
 		}
 
 		public bool ShouldSerializeFormatStyle()
@@ -1195,7 +1195,7 @@ namespace Janus.Windows.ExplorerBar
 				if (this.showGroupCaption != value)
 				{
 					this.showGroupCaption = value;
-					sc();
+					RefreshLayout();
 				}
 
 			}

@@ -304,14 +304,14 @@ namespace Janus.Windows.ExplorerBar
         internal void NotifyItemsChanged()
         {
             if (this.ownerGroup != null) {
-                this.ownerGroup.sc();
+                this.ownerGroup.RefreshLayout();
             }
         }
         
         internal void NotifyGroup()
         {
             if (this.ownerGroup != null) {
-                this.ownerGroup.sf();
+                this.ownerGroup.InvalidateDraw();
             }
         }
         

@@ -370,7 +370,7 @@ namespace Janus.Windows.ExplorerBar.Design
             ExplorerBarGroupCollection gs = new ExplorerBarGroupCollection(this.explorerBar);
             foreach (ExplorerBarGroup g in this.explorerBar.Groups)
             {
-                ExplorerBarGroup g1 = g.se();
+                ExplorerBarGroup g1 = g.Clone();
                 // Items are cloned and re-added one by one, so each copied group holds its own
                 // item objects.
                 foreach (ExplorerBarItem item in g.Items)
@@ -588,7 +588,7 @@ namespace Janus.Windows.ExplorerBar.Design
                         // number matches its position.
                         itemsNode = new TreeNode("(" + this.groups.Nodes.Count + ") " + group.Key, 12, 12);
                         itemsNode.Tag = group;
-                        group.ls = (ExplorerBarGroupCollection)this.groups.Tag;
+                        group.collection = (ExplorerBarGroupCollection)this.groups.Tag;
                         this.groups.Nodes.Add(itemsNode);
                         this.itemsView.SelectedNode = itemsNode;
                         // Every group node must get its "Items" child, because SetGroups reads
@@ -666,7 +666,7 @@ namespace Janus.Windows.ExplorerBar.Design
             {
                 ExplorerBarGroup group = (ExplorerBarGroup)this.groups.Nodes[i].Tag;
                 // Each group's Collection is cleared before it is added back through AddRange.
-                group.ls = null;
+                group.collection = null;
                 // Relies on the "Items" node being the first child of each group node.
                 TreeNode itemsNode = this.groups.Nodes[i].Nodes[0];
                 this.SetItems(itemsNode, group);
@@ -745,7 +745,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 ExplorerBarGroup g = (ExplorerBarGroup)n.Tag;
                 // A null Collection marks a group that SetGroups has detached; such a group is
                 // removed from the live bar.
-                if (g.ls == null)
+                if (g.collection == null)
                 {
                     this.explorerBar.Groups.Remove(g);
                 }
