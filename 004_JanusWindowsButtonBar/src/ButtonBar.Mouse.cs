@@ -1061,7 +1061,7 @@ namespace Janus.Windows.ButtonBar
 			Invalidate(ClientRectangle, true);
 		}
 
-		internal void w()
+		internal void InvalidateBar()
 		{
 			Invalidate();
 		}

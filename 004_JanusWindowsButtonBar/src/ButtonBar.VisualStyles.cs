@@ -680,7 +680,7 @@ namespace Janus.Windows.ButtonBar
 		/// <param name="s">A ButtonBarFormatStyle object to set the style.</param>
 		/// <param name="p">The VisualStyle to apply to the format style.</param>
 		/// -----------------------------------------------------------------------------
-		private void a(ButtonBarFormatStyle s, VisualStyle p)
+		private void ApplyVisualStyle(ButtonBarFormatStyle s, VisualStyle p)
 		{
 			// A style already at p is left untouched. Any VisualStyle other than Office2003 maps
 			// to the Office2000 ButtonBarStyle.
@@ -716,19 +716,19 @@ namespace Janus.Windows.ButtonBar
 			switch (ca)
 			{
 				case ThemedArea.Background:
-					a(GroupsBackgroundFormatStyle, vs);
+					ApplyVisualStyle(GroupsBackgroundFormatStyle, vs);
 					break;
 
 				case ThemedArea.Groups:
-					a(GroupsFormatStyle, vs);
-					a(HoverGroupFormatStyle, vs);
+					ApplyVisualStyle(GroupsFormatStyle, vs);
+					ApplyVisualStyle(HoverGroupFormatStyle, vs);
 					RefreshLayout(false);
 					break;
 
 				case ThemedArea.Items:
-					a(HoverItemFormatStyle, vs);
-					a(SelectedItemFormatStyle, vs);
-					a(ItemsFormatStyle, vs);
+					ApplyVisualStyle(HoverItemFormatStyle, vs);
+					ApplyVisualStyle(SelectedItemFormatStyle, vs);
+					ApplyVisualStyle(ItemsFormatStyle, vs);
 					break;
 
 				case ThemedArea.Border:

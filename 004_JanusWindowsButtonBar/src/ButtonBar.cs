@@ -773,7 +773,7 @@ namespace Janus.Windows.ButtonBar
         /// </summary>
         private void SerializeLayout(JanusLayoutWriter writer) 
         {
-	        if (this.VisualStyleAreas.a())
+	        if (this.VisualStyleAreas.HasOwnStyles())
 	        {
 		        writer.AddValue(global::b.a("ᒿᓒᓜᓞᓊᓕᒼᓝᓢᓕᓎᒪᓛᓎᓊᓜ"), this.VisualStyleAreas);
 	        }

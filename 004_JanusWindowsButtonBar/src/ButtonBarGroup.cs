@@ -246,21 +246,21 @@ namespace Janus.Windows.ButtonBar
 		{
 			// A redraw is requested only when this group is the bar's selected group. Changes to
 			// other groups raise no redraw here.
-			if (this.groupCollection != null && this.groupCollection.a() != null)
+			if (this.groupCollection != null && this.groupCollection.GetButtonBar() != null)
 			{
-				if (this == this.groupCollection.a().SelectedGroup)
-					groupCollection.rk();
+				if (this == this.groupCollection.GetButtonBar().SelectedGroup)
+					groupCollection.NotifyAppearanceChanged();
 			}
 		}
 		internal void NotifyStyleChanged()
 		{
 			if (this.groupCollection != null)
-				this.groupCollection.b();
+				this.groupCollection.NotifyStyleChanged();
 		}
 		internal void NotifyChanged()
 		{
 			if (this.groupCollection != null)
-				this.groupCollection.c();
+				this.groupCollection.NotifyGroupChanged();
 		}
 		internal ButtonBarGroup CloneGroup()
 		{
@@ -430,7 +430,7 @@ namespace Janus.Windows.ButtonBar
 					// Visibility changes are passed to the owning bar. A group with no collection
 					// only stores the new value.
 					if (this.groupCollection != null)
-						this.groupCollection.a().SetGroupVisible(this, value);
+						this.groupCollection.GetButtonBar().SetGroupVisible(this, value);
 				}
 			}
 		}
@@ -637,7 +637,7 @@ namespace Janus.Windows.ButtonBar
 					// here only through SetSelected.
 					if (!value || this.groupCollection == null)
 						throw new InvalidOperationException();
-					this.groupCollection.a().SelectedGroup = this;
+					this.groupCollection.GetButtonBar().SelectedGroup = this;
 				}
 			}
 		}
@@ -702,7 +702,7 @@ namespace Janus.Windows.ButtonBar
 					// becoming or ceasing to be a container. A detached group only stores the
 					// flag.
 					if (this.groupCollection != null)
-						this.groupCollection.a(this);
+						this.groupCollection.NotifyContainerChanged(this);
 				}
 			}
 		}
@@ -729,7 +729,7 @@ namespace Janus.Windows.ButtonBar
 					// stored but not linked here.
 					if (this.groupCollection != null && this.containerControl != null)
 					{
-						this.containerControl.bar = this.groupCollection.a();
+						this.containerControl.bar = this.groupCollection.GetButtonBar();
 						this.containerControl.currentGroup = this;
 					}
 					this.RefreshIfSelected();
@@ -745,7 +745,7 @@ namespace Janus.Windows.ButtonBar
 			get
 			{
 				if (this.groupCollection != null)
-					return this.groupCollection.a();
+					return this.groupCollection.GetButtonBar();
 				return null;
 			}
 		}

@@ -67,7 +67,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// The bar the groups belong to.
 		/// </summary>
-		internal ButtonBar a()
+		internal ButtonBar GetButtonBar()
 		{
 			return buttonBar;
 		}
@@ -75,7 +75,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// A group became or stopped being a container: the bar makes or drops its control.
 		/// </summary>
-		internal void a(ButtonBarGroup group)
+		internal void NotifyContainerChanged(ButtonBarGroup group)
 		{
 			if (buttonBar != null)
 				buttonBar.UpdateGroupContainer(group);
@@ -84,7 +84,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// A group's style changed: the bar lays its groups out again.
 		/// </summary>
-		internal void b()
+		internal void NotifyStyleChanged()
 		{
 			if (buttonBar != null)
 				buttonBar.RefreshLayout(false);
@@ -93,7 +93,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// A group changed: the bar lays its groups out again.
 		/// </summary>
-		internal void c()
+		internal void NotifyGroupChanged()
 		{
 			if (buttonBar != null)
 				buttonBar.RefreshLayout(false);
@@ -102,10 +102,10 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// The selected group changed its look: the bar repaints.
 		/// </summary>
-		internal void rk()
+		internal void NotifyAppearanceChanged()
 		{
 			if (buttonBar != null)
-				buttonBar.w();
+				buttonBar.InvalidateBar();
 		}
 
 		/// <summary>

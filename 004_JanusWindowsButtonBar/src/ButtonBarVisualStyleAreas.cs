@@ -52,7 +52,7 @@ namespace Janus.Windows.ButtonBar
 		/// <summary>
 		/// Whether an area has a style of its own, so the areas are worth writing to a layout.
 		/// </summary>
-		internal bool a()
+		internal bool HasOwnStyles()
 		{
 			return backgroundStyle != VisualStyle.Default || controlBorderStyle != VisualStyle.Default
 				|| groupsStyle != VisualStyle.Default || itemsStyle != VisualStyle.Default;
