@@ -763,7 +763,7 @@ namespace Janus.Windows.ButtonBar
 
 			if (dragItem != null)
 			{
-				this.a(null, (ButtonBarItem)null);
+				this.SetDropItem(null, (ButtonBarItem)null);
 				ButtonBarItem oldItem = GetLastVisibleItem(activeGroup);
 
 				if (clientArea.Contains(point))
@@ -885,7 +885,7 @@ namespace Janus.Windows.ButtonBar
 
 					if (this.dropButtonIndex != -1)
 					{
-						this.a(null, (ButtonBarGroup)null);
+						this.SetDropGroup(null, (ButtonBarGroup)null);
 					}
 				}
 			}

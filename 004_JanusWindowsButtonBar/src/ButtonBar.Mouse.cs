@@ -14,7 +14,7 @@ namespace Janus.Windows.ButtonBar
 {
 	public partial class ButtonBar : Control, IButtonBarOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl
 	{
-		private void a(Graphics graphics, ButtonBarGroup group)
+		private void SetDropGroup(Graphics graphics, ButtonBarGroup group)
 		{
 			// A Graphics is created only when the caller passes none, and only such a Graphics is
 			// disposed here.
@@ -29,7 +29,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				Rectangle bounds = groups[dropButtonIndex].Bounds;
 				if (!IsThemed(ThemedArea.Groups))
-					this.a(graphics, bounds);
+					this.DrawDropHighlight(graphics, bounds);
 				else
 				{
 					Invalidate(bounds);
@@ -41,7 +41,7 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				dropButtonIndex = group.Index;
-				this.a(graphics, group.Bounds);
+				this.DrawDropHighlight(graphics, group.Bounds);
 			}
 			if (!ownsGraphics)
 				return;
@@ -49,7 +49,7 @@ namespace Janus.Windows.ButtonBar
 			graphics = null;
 		}
 
-		private void a(Graphics graphics, ButtonBarItem item)
+		private void SetDropItem(Graphics graphics, ButtonBarItem item)
 		{
 			Rectangle bounds;
 			if (dropItemIndex != -1)
@@ -61,7 +61,7 @@ namespace Janus.Windows.ButtonBar
 					// clientArea.
 					if (bounds.Right > clientArea.Right)
 						bounds.Width = clientArea.Right - bounds.Left;
-					this.a(graphics, bounds);
+					this.DrawDropHighlight(graphics, bounds);
 				}
 				else
 				{
@@ -81,7 +81,7 @@ namespace Janus.Windows.ButtonBar
 			bounds = item.Boundaries;
 			if (bounds.Right > clientArea.Right)
 				bounds.Width = clientArea.Right - bounds.Left;
-			this.a(graphics, bounds);
+			this.DrawDropHighlight(graphics, bounds);
 		}
 
 		internal Brush GetSelectedItemBrush()
@@ -114,7 +114,7 @@ namespace Janus.Windows.ButtonBar
 			Invalidate();
 		}
 
-		private void a(Graphics graphics, Rectangle bounds)
+		private void DrawDropHighlight(Graphics graphics, Rectangle bounds)
 		{
 			bool ownsGraphics = false;
 			if (graphics == null)
@@ -164,9 +164,9 @@ namespace Janus.Windows.ButtonBar
 				dropLinePosition = -1;
 			}
 			if (dropItemIndex != -1)
-				this.a(null, (ButtonBarItem)null);
+				this.SetDropItem(null, (ButtonBarItem)null);
 			if (dropButtonIndex != -1)
-				this.a(null, (ButtonBarGroup)null);
+				this.SetDropGroup(null, (ButtonBarGroup)null);
 			if (timer.Enabled)
 			{
 				timer.Stop();
@@ -227,13 +227,13 @@ namespace Janus.Windows.ButtonBar
 				}
 				ButtonBarGroup targetGroup = this.GetGroupAt(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
-				this.a(graphics, (ButtonBarItem)null);
+				this.SetDropItem(graphics, (ButtonBarItem)null);
 				if (dragItem != null && dragAppearance == DragMode.Automatic)
 				{
 					if (!Object.ReferenceEquals(targetGroup, activeGroup) && targetGroup != null)
 					{
 						if (dropButtonIndex != targetGroup.Index)
-							this.a(graphics, targetGroup);
+							this.SetDropGroup(graphics, targetGroup);
 						// Hovering over another group for 400 ms switches to it while dragging an
 						// item. Auto-scroll below uses a faster 100 ms tick.
 						timer.Interval = 400;
@@ -245,10 +245,10 @@ namespace Janus.Windows.ButtonBar
 				else if (dragGroup != null && !Object.ReferenceEquals(dragGroup, targetGroup) && targetGroup != null)
 				{
 					if (targetGroup.Index != dropButtonIndex)
-						this.a(graphics, targetGroup);
+						this.SetDropGroup(graphics, targetGroup);
 				}
 				else if (Object.ReferenceEquals(dragGroup, targetGroup) && dropButtonIndex != -1)
-					this.a(graphics, (ButtonBarGroup)null);
+					this.SetDropGroup(graphics, (ButtonBarGroup)null);
 				graphics.Dispose();
 				graphics = null;
 				return;
@@ -257,7 +257,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (timer.Enabled && groupSwitchPending)
 				{
-					this.a(null, (ButtonBarItem)null);
+					this.SetDropItem(null, (ButtonBarItem)null);
 					timer.Stop();
 					timer.Dispose();
 					autoScrolling = false;
@@ -271,7 +271,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!timer.Enabled)
 					{
-						this.a(null, (ButtonBarItem)null);
+						this.SetDropItem(null, (ButtonBarItem)null);
 						timer.Interval = 100;
 						autoScrollingUp = true;
 						autoScrolling = true;
@@ -282,7 +282,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!timer.Enabled)
 					{
-						this.a(null, (ButtonBarItem)null);
+						this.SetDropItem(null, (ButtonBarItem)null);
 						timer.Interval = 100;
 						autoScrollingDown = true;
 						autoScrolling = true;
@@ -321,7 +321,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				Graphics graphics = CreateGraphics();
 				if (dropButtonIndex != activeGroup.Index)
-					this.a(graphics, activeGroup);
+					this.SetDropGroup(graphics, activeGroup);
 				if (targetItem != null && !Object.ReferenceEquals(targetItem, dragItem))
 				{
 					int bottom = targetItem.TextBounds.Bottom;
@@ -330,7 +330,7 @@ namespace Janus.Windows.ButtonBar
 					if (dragStyle == DragStyle.InvertedRect)
 					{
 						if (targetItem.Index != dropItemIndex)
-							this.a(graphics, targetItem);
+							this.SetDropItem(graphics, targetItem);
 					}
 					else if (bottom <= clientArea.Bottom)
 					{
@@ -397,13 +397,13 @@ namespace Janus.Windows.ButtonBar
 					else if (DragStyle == DragStyle.Normal)
 						this.DrawDropIndicator(graphics, -1);
 					if (DragStyle == DragStyle.InvertedRect)
-						this.a(graphics, (ButtonBarItem)null);
+						this.SetDropItem(graphics, (ButtonBarItem)null);
 				}
 				graphics.Dispose();
 				return;
 			}
 			if (dropButtonIndex != -1)
-				this.a(null, (ButtonBarGroup)null);
+				this.SetDropGroup(null, (ButtonBarGroup)null);
 		}
 
 		private Boolean IsOutsideDragBox(int x, int y)
@@ -451,9 +451,9 @@ namespace Janus.Windows.ButtonBar
 				if (dropLinePosition != -1)
 					this.DrawDropIndicator(null, -1);
 				if (dropItemIndex != -1)
-					this.a(null, (ButtonBarItem)null);
+					this.SetDropItem(null, (ButtonBarItem)null);
 				if (dropButtonIndex != -1)
-					this.a(null, (ButtonBarGroup)null);
+					this.SetDropGroup(null, (ButtonBarGroup)null);
 				e.Action = DragAction.Cancel;
 			}
 		}
