@@ -763,7 +763,7 @@ namespace Janus.Windows.ButtonBar
 
 			if (dragItem != null)
 			{
-				this.SetDropItem(null, (ButtonBarItem)null);
+				this.SetDropItem(null, null);
 				ButtonBarItem oldItem = GetLastVisibleItem(activeGroup);
 
 				if (clientArea.Contains(point))
@@ -885,7 +885,7 @@ namespace Janus.Windows.ButtonBar
 
 					if (this.dropButtonIndex != -1)
 					{
-						this.SetDropGroup(null, (ButtonBarGroup)null);
+						this.SetDropGroup(null, null);
 					}
 				}
 			}

@@ -164,9 +164,9 @@ namespace Janus.Windows.ButtonBar
 				dropLinePosition = -1;
 			}
 			if (dropItemIndex != -1)
-				this.SetDropItem(null, (ButtonBarItem)null);
+				this.SetDropItem(null, null);
 			if (dropButtonIndex != -1)
-				this.SetDropGroup(null, (ButtonBarGroup)null);
+				this.SetDropGroup(null, null);
 			if (timer.Enabled)
 			{
 				timer.Stop();
@@ -227,7 +227,7 @@ namespace Janus.Windows.ButtonBar
 				}
 				ButtonBarGroup targetGroup = this.GetGroupAt(point.X, point.Y);
 				Graphics graphics = CreateGraphics();
-				this.SetDropItem(graphics, (ButtonBarItem)null);
+				this.SetDropItem(graphics, null);
 				if (dragItem != null && dragAppearance == DragMode.Automatic)
 				{
 					if (!Object.ReferenceEquals(targetGroup, activeGroup) && targetGroup != null)
@@ -248,7 +248,7 @@ namespace Janus.Windows.ButtonBar
 						this.SetDropGroup(graphics, targetGroup);
 				}
 				else if (Object.ReferenceEquals(dragGroup, targetGroup) && dropButtonIndex != -1)
-					this.SetDropGroup(graphics, (ButtonBarGroup)null);
+					this.SetDropGroup(graphics, null);
 				graphics.Dispose();
 				graphics = null;
 				return;
@@ -257,7 +257,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				if (timer.Enabled && groupSwitchPending)
 				{
-					this.SetDropItem(null, (ButtonBarItem)null);
+					this.SetDropItem(null, null);
 					timer.Stop();
 					timer.Dispose();
 					autoScrolling = false;
@@ -271,7 +271,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!timer.Enabled)
 					{
-						this.SetDropItem(null, (ButtonBarItem)null);
+						this.SetDropItem(null, null);
 						timer.Interval = 100;
 						autoScrollingUp = true;
 						autoScrolling = true;
@@ -282,7 +282,7 @@ namespace Janus.Windows.ButtonBar
 				{
 					if (!timer.Enabled)
 					{
-						this.SetDropItem(null, (ButtonBarItem)null);
+						this.SetDropItem(null, null);
 						timer.Interval = 100;
 						autoScrollingDown = true;
 						autoScrolling = true;
@@ -397,13 +397,13 @@ namespace Janus.Windows.ButtonBar
 					else if (DragStyle == DragStyle.Normal)
 						this.DrawDropIndicator(graphics, -1);
 					if (DragStyle == DragStyle.InvertedRect)
-						this.SetDropItem(graphics, (ButtonBarItem)null);
+						this.SetDropItem(graphics, null);
 				}
 				graphics.Dispose();
 				return;
 			}
 			if (dropButtonIndex != -1)
-				this.SetDropGroup(null, (ButtonBarGroup)null);
+				this.SetDropGroup(null, null);
 		}
 
 		private Boolean IsOutsideDragBox(int x, int y)
@@ -451,9 +451,9 @@ namespace Janus.Windows.ButtonBar
 				if (dropLinePosition != -1)
 					this.DrawDropIndicator(null, -1);
 				if (dropItemIndex != -1)
-					this.SetDropItem(null, (ButtonBarItem)null);
+					this.SetDropItem(null, null);
 				if (dropButtonIndex != -1)
-					this.SetDropGroup(null, (ButtonBarGroup)null);
+					this.SetDropGroup(null, null);
 				e.Action = DragAction.Cancel;
 			}
 		}
@@ -461,8 +461,8 @@ namespace Janus.Windows.ButtonBar
 		protected override void OnMouseLeave(EventArgs e)
 		{
 			base.OnMouseLeave(e);
-			this.SetHotItem((ButtonBarItem)null);
-			SetFocusedGroup((ButtonBarGroup)null);
+			this.SetHotItem(null);
+			SetFocusedGroup(null);
 		}
 
 		private void ShowToolTip(String toolTipText)
@@ -584,7 +584,7 @@ namespace Janus.Windows.ButtonBar
 			if (clientArea.Contains(e.X, e.Y))
 			{
 				ButtonBarItem item = this.GetItemAt(e.X, e.Y);
-				SetFocusedGroup((ButtonBarGroup)null);
+				SetFocusedGroup(null);
 				if (item != null)
 				{
 					// While the left button is held, only the pressed item reacts to hover.
@@ -612,7 +612,7 @@ namespace Janus.Windows.ButtonBar
 						}
 					}
 				}
-				this.SetCursor((Cursor)null);
+				this.SetCursor(null);
 				if (toolTip != null)
 				{
 					toolTip.Dispose();
@@ -620,7 +620,7 @@ namespace Janus.Windows.ButtonBar
 					toolTipItemIndex = -1;
 					toolTipGroupIndex = -1;
 				}
-				this.SetHotItem((ButtonBarItem)null);
+				this.SetHotItem(null);
 				return;
 			}
 			ButtonBarGroup group = this.GetGroupAt(e.X, e.Y);
@@ -643,7 +643,7 @@ namespace Janus.Windows.ButtonBar
 			}
 			else
 			{
-				this.SetCursor((Cursor)null);
+				this.SetCursor(null);
 				if (toolTip != null)
 				{
 					toolTip.Dispose();
@@ -651,9 +651,9 @@ namespace Janus.Windows.ButtonBar
 					toolTipItemIndex = -1;
 					toolTipGroupIndex = -1;
 				}
-				SetFocusedGroup((ButtonBarGroup)null);
+				SetFocusedGroup(null);
 			}
-			this.SetHotItem((ButtonBarItem)null);
+			this.SetHotItem(null);
 		}
 
 		[Description("Indicates whether the user can drag groups to change their position in the ButtonBar.")]
@@ -849,7 +849,7 @@ namespace Janus.Windows.ButtonBar
 					ButtonBarItem item = this.GetItemAt(e.X, e.Y);
 					if (item != null && item.Enabled && activeGroup.Enabled)
 					{
-						this.SetHotItem((ButtonBarItem)null);
+						this.SetHotItem(null);
 						item.state = ItemState.SelectedFocus;
 						pressedItem = item;
 						this.SetHotItem(item);
@@ -936,7 +936,7 @@ namespace Janus.Windows.ButtonBar
 					if (!Object.ReferenceEquals(group, activeGroup))
 					{
 						firstVisibleItem = null;
-						this.SetHotItem((ButtonBarItem)null);
+						this.SetHotItem(null);
 						// The InitializeGroup path is taken only when hasContainerGroups is off, clientArea has area and no
 						// unfold effect is set. Otherwise the group is assigned directly.
 						if (!hasContainerGroups && clientArea.Height > 0 && clientArea.Width > 0 && unfoldEffect == UnfoldEffect.None)
@@ -988,7 +988,7 @@ namespace Janus.Windows.ButtonBar
 			if (selectedItem != null && selectedItem.state != ItemState.Normal && !keepSelection)
 			{
 				this.SetHotItem(selectedItem);
-				this.SetHotItem((ButtonBarItem)null);
+				this.SetHotItem(null);
 			}
 		}
 
@@ -1053,7 +1053,7 @@ namespace Janus.Windows.ButtonBar
 
 		internal void RefreshLayout(Boolean resetItem)
 		{
-			this.SetHotItem((ButtonBarItem)null);
+			this.SetHotItem(null);
 			if (resetItem)
 				firstVisibleItem = null;
 			controlAreaPainted = false;

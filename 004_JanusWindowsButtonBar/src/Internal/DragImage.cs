@@ -101,7 +101,7 @@ namespace Janus.Windows.ButtonBar.Internal
         graphics = Graphics.FromImage(bitmap);
         targetDC = graphics.GetHdc();
         // Copies the screen pixels into the bitmap. 0x00CC0020 is the raster operation SRCCOPY.
-        NativeMethods.BitBlt(targetDC, 0, 0, width, height, sourceDC, x, y, (int)0x00CC0020);
+        NativeMethods.BitBlt(targetDC, 0, 0, width, height, sourceDC, x, y, 0x00CC0020);
       }
       finally
       {
