@@ -51,8 +51,8 @@ namespace Janus.Windows.CalendarCombo
 			this.dayHeadersFormatStyle = new CalendarFormatStyle(this, PredefinedStyle.None);
 			this.monthBackgroundStyle = new CalendarBackgroundStyle(this, PredefinedStyle.None);
 
-			this.upScrollbarShape = new FooterButton();
-			this.downScrollbarShape = new FooterButton();
+			this.todayButtonShape = new FooterButton();
+			this.nullButtonShape = new FooterButton();
 			this.todayButtonText = "Today";
 			this.nullButtonText = "None";
 			this.dayLeftMonth = todayButtonText;
@@ -146,8 +146,8 @@ namespace Janus.Windows.CalendarCombo
 			int top = 1 + month.Height * this.rows;
 			int width = Math.Max(month.Width * this.columns / 2 - this.gap.Width, 0);
 			int height = Math.Max(this.footerHeight - this.gap.Height, 0);
-			this.upScrollbarShape.bounds = this.goTodayFooter ? new Rectangle(1 + this.gap.Width / 2, top, width, height) : Rectangle.Empty;
-			this.downScrollbarShape.bounds = this.goNullFooter ? new Rectangle(1 + this.gap.Width / 2 + month.Width * this.columns / 2, top, width, height) : Rectangle.Empty;
+			this.todayButtonShape.bounds = this.goTodayFooter ? new Rectangle(1 + this.gap.Width / 2, top, width, height) : Rectangle.Empty;
+			this.nullButtonShape.bounds = this.goNullFooter ? new Rectangle(1 + this.gap.Width / 2 + month.Width * this.columns / 2, top, width, height) : Rectangle.Empty;
 
 			if (created)
 				ResolveShapes(false);
@@ -166,8 +166,8 @@ namespace Janus.Windows.CalendarCombo
 		{
 			SetMouseOverShape(null);
 			SetPressedButton(null);
-			SetMouseOverScrollbarShape(null);
-			SetUnderMouseScrollbarShape(null);
+			SetMouseOverFooterButton(null);
+			SetPressedFooterButton(null);
 		}
 
 		/// <summary>

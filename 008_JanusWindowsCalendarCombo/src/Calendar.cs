@@ -94,10 +94,10 @@ namespace Janus.Windows.CalendarCombo
 
 		Rectangle ptmp;
 
-		FooterButton upScrollbarShape;
-		FooterButton downScrollbarShape;
-		FooterButton mouseOverScrollbarShape;
-		FooterButton underMouseScrollbarShape;
+		FooterButton todayButtonShape;
+		FooterButton nullButtonShape;
+		FooterButton mouseOverFooterButton;
+		FooterButton pressedFooterButton;
 		// Indica si el control se muestra como un drop-down control
 		internal bool droppedDownControl;
 		string dayLeftMonth;
@@ -252,7 +252,7 @@ namespace Janus.Windows.CalendarCombo
         {
             base.OnMouseLeave(e);
             this.SetMouseOverShape(null);
-            this.SetMouseOverScrollbarShape(null);
+            this.SetMouseOverFooterButton(null);
         }
 
         [Description("The color that blends with the BackColor and BackColorGradient properties of the CalendarFormatStyle and CalendarBackgroundStyle when its Blend property is not zero.")]
@@ -313,21 +313,21 @@ namespace Janus.Windows.CalendarCombo
             // A release over the Today or clear button counts as a click only when the pointer is
             // still inside that button. Both branches return, so a day click is not processed as
             // well.
-            if (this.underMouseScrollbarShape == this.upScrollbarShape)
+            if (this.pressedFooterButton == this.todayButtonShape)
             {
-                if (this.upScrollbarShape.bounds.Contains(e.X, e.Y))
-                    this.OnUpScrollbarActionClick();
+                if (this.todayButtonShape.bounds.Contains(e.X, e.Y))
+                    this.OnTodayButtonClick();
                 else PaintHelper.SetCapture(this, true);
 
-                this.SetUnderMouseScrollbarShape(null);
+                this.SetPressedFooterButton(null);
                 return;
             }
-            else if (this.underMouseScrollbarShape == this.downScrollbarShape)
+            else if (this.pressedFooterButton == this.nullButtonShape)
             {
-                if (this.downScrollbarShape.bounds.Contains(e.X, e.Y))
-                    this.OnDownScrollbarActionClick();
+                if (this.nullButtonShape.bounds.Contains(e.X, e.Y))
+                    this.OnNullButtonClick();
 
-                this.SetUnderMouseScrollbarShape(null);
+                this.SetPressedFooterButton(null);
                 return;
             }
 
@@ -406,20 +406,20 @@ namespace Janus.Windows.CalendarCombo
         protected override void OnMouseMove(MouseEventArgs e)
         {
             base.OnMouseMove(e);
-            if (this.underMouseScrollbarShape != null)
+            if (this.pressedFooterButton != null)
             {
-                if (this.HitTestGlobalButton(e.X, e.Y) != this.underMouseScrollbarShape)
+                if (this.HitTestGlobalButton(e.X, e.Y) != this.pressedFooterButton)
                 {
-                    this.underMouseScrollbarShape.SetPressedState(false);
+                    this.pressedFooterButton.SetPressedState(false);
                 }
                 else
                 {
-                    this.underMouseScrollbarShape.SetPressedState(true);
+                    this.pressedFooterButton.SetPressedState(true);
                 }
                 return;
             }
             if (e.Button == MouseButtons.None)
-                this.SetMouseOverScrollbarShape(this.HitTestGlobalButton(e.X, e.Y));
+                this.SetMouseOverFooterButton(this.HitTestGlobalButton(e.X, e.Y));
 
             MonthLayout mouseOverShape;
 
@@ -547,7 +547,7 @@ namespace Janus.Windows.CalendarCombo
 						this.SelectedDate = clickedShapePart.Date;
 					}
 
-                    this.SetUnderMouseScrollbarShape(this.HitTestGlobalButton(e.X,e.Y));						
+                    this.SetPressedFooterButton(this.HitTestGlobalButton(e.X,e.Y));						
 				}
 			}
 			catch
@@ -559,10 +559,10 @@ namespace Janus.Windows.CalendarCombo
 
 		private FooterButton HitTestGlobalButton (int x, int y)
 		{
-			if (upScrollbarShape.Contains (x, y))
-				return upScrollbarShape;
-			else if (downScrollbarShape.Contains (x, y))
-				return downScrollbarShape;
+			if (todayButtonShape.Contains (x, y))
+				return todayButtonShape;
+			else if (nullButtonShape.Contains (x, y))
+				return nullButtonShape;
         
 			return null;
 		}
@@ -886,41 +886,41 @@ namespace Janus.Windows.CalendarCombo
 					}
 				}
 
-				if(this.upScrollbarShape.bounds!=Rectangle.Empty)
+				if(this.todayButtonShape.bounds!=Rectangle.Empty)
 					if(this.showArrowButton && Office2003Painter.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
-							dropDownVisualStyle.DrawBackgroundShape(graphics,this.upScrollbarShape.bounds,this.upScrollbarShape.bounds,this.upScrollbarShape.BackColor,this.upScrollbarShape.BackColor2,Enabled,false,true,false);
-							this.DrawBorder(graphics, this.DayLeftMonth, this.upScrollbarShape.bounds);
+							dropDownVisualStyle.DrawBackgroundShape(graphics,this.todayButtonShape.bounds,this.todayButtonShape.bounds,this.todayButtonShape.BackColor,this.todayButtonShape.BackColor2,Enabled,false,true,false);
+							this.DrawBorder(graphics, this.DayLeftMonth, this.todayButtonShape.bounds);
 
 						}
 						else
 						{
-							XPButtonPainter.DrawShape(graphics, this.upScrollbarShape.bounds, this.HeaderFont, this.dayLeftMonth,this.upScrollbarShape.BackColor,this.upScrollbarShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.todayButtonShape.bounds, this.HeaderFont, this.dayLeftMonth,this.todayButtonShape.BackColor,this.todayButtonShape.BackColor2);
 						}
 					}
 					else
-						this.upScrollbarShape.RenderText(graphics,
+						this.todayButtonShape.RenderText(graphics,
 															this.dayLeftMonth, this.HeaderFont,
 															this.GetGlobalControlStyle(),
 															RightToLeft == RightToLeft.Yes);
 
-				if(this.downScrollbarShape.bounds!=Rectangle.Empty)
+				if(this.nullButtonShape.bounds!=Rectangle.Empty)
 					if(this.showArrowButton && Office2003Painter.IsSoftBlueTheme(VisualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003))
 					{
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
-							dropDownVisualStyle.DrawBackgroundShape(graphics,this.downScrollbarShape.bounds,this.downScrollbarShape.bounds,this.downScrollbarShape.BackColor,this.downScrollbarShape.BackColor2,Enabled,false,true,false);
-							this.DrawBorder(graphics, this.DayRightMonth, this.downScrollbarShape.bounds);
+							dropDownVisualStyle.DrawBackgroundShape(graphics,this.nullButtonShape.bounds,this.nullButtonShape.bounds,this.nullButtonShape.BackColor,this.nullButtonShape.BackColor2,Enabled,false,true,false);
+							this.DrawBorder(graphics, this.DayRightMonth, this.nullButtonShape.bounds);
 						}
 						else
 						{
-							XPButtonPainter.DrawShape(graphics, this.downScrollbarShape.bounds, this.HeaderFont, this.DayRightMonth,this.downScrollbarShape.BackColor,this.downScrollbarShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.nullButtonShape.bounds, this.HeaderFont, this.DayRightMonth,this.nullButtonShape.BackColor,this.nullButtonShape.BackColor2);
 						}
 					}
 					else
-						downScrollbarShape.RenderText(graphics,
+						nullButtonShape.RenderText(graphics,
 															this.dayRightMonth, this.HeaderFont,
 															this.GetGlobalControlStyle(),
 															RightToLeft == RightToLeft.Yes);
@@ -2702,39 +2702,39 @@ namespace Janus.Windows.CalendarCombo
 			return true;
 		}
 
-		private FooterButton MouseOverScrollbarShape
+		private FooterButton MouseOverFooterButton
 		{
-			get { return this.mouseOverScrollbarShape; }
+			get { return this.mouseOverFooterButton; }
 		}
 
-        private void SetMouseOverScrollbarShape(FooterButton newShape)
+        private void SetMouseOverFooterButton(FooterButton newShape)
         {
-            if (this.mouseOverScrollbarShape != newShape)
+            if (this.mouseOverFooterButton != newShape)
             {
-                if (this.mouseOverScrollbarShape != null)
-                    this.mouseOverScrollbarShape.SetMouseOverState(false);
+                if (this.mouseOverFooterButton != null)
+                    this.mouseOverFooterButton.SetMouseOverState(false);
 
-                this.mouseOverScrollbarShape = newShape;
-                if (this.mouseOverScrollbarShape != null)
-                    this.mouseOverScrollbarShape.SetMouseOverState(true);
+                this.mouseOverFooterButton = newShape;
+                if (this.mouseOverFooterButton != null)
+                    this.mouseOverFooterButton.SetMouseOverState(true);
             }
         }
 
-		private FooterButton UnderMouseScrollbarShape
+		private FooterButton PressedFooterButton
 		{
-			get { return this.underMouseScrollbarShape; }
+			get { return this.pressedFooterButton; }
 		}
 
-        private void SetUnderMouseScrollbarShape(FooterButton newShape)
+        private void SetPressedFooterButton(FooterButton newShape)
         {
-            if (this.underMouseScrollbarShape != newShape)
+            if (this.pressedFooterButton != newShape)
             {
-                if (this.underMouseScrollbarShape != null)
-                    this.underMouseScrollbarShape.SetPressedState(false);
+                if (this.pressedFooterButton != null)
+                    this.pressedFooterButton.SetPressedState(false);
 
-                this.underMouseScrollbarShape = newShape;
-                if (this.underMouseScrollbarShape != null)
-                    this.underMouseScrollbarShape.SetPressedState(true);
+                this.pressedFooterButton = newShape;
+                if (this.pressedFooterButton != null)
+                    this.pressedFooterButton.SetPressedState(true);
             }
         }
 
@@ -2782,7 +2782,7 @@ namespace Janus.Windows.CalendarCombo
         /// The Today button selects today's date, closes the calendar, and then lets the owning
         /// combo close up.
         /// </summary>
-        void OnUpScrollbarActionClick()
+        void OnTodayButtonClick()
         {
             this.SelectedDate = DateTime.Today;
             if (this.dropOwner is CalendarCombo)
@@ -2800,7 +2800,7 @@ namespace Janus.Windows.CalendarCombo
         /// The clear button sets the flag so the selected day is painted without the selected
         /// style. The owning combo then removes its date after the calendar closes.
         /// </summary>
-        void OnDownScrollbarActionClick ()
+        void OnNullButtonClick ()
         {
             this.selectedDayWithForeColor = true;
             if (this.dropOwner is CalendarCombo)
