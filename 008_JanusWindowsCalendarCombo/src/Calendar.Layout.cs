@@ -176,12 +176,12 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		internal bool IsNullSelected()
 		{
-			return this.selectedDayWithForeColor;
+			return this.nullSelected;
 		}
 
 		internal void SetNullSelected(bool value)
 		{
-			this.selectedDayWithForeColor = value;
+			this.nullSelected = value;
 			Invalidate();
 		}
 

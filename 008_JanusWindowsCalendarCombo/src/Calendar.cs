@@ -102,8 +102,8 @@ namespace Janus.Windows.CalendarCombo
 		internal bool droppedDownControl;
 		string dayLeftMonth;
 		string dayRightMonth;
-		// color text day select
-		bool selectedDayWithForeColor;
+		// no date selected: set by the None button and for a null value
+		bool nullSelected;
 		bool goTodayHeader;
 		bool goTodayFooter;
 		bool goNullFooter;
@@ -1144,8 +1144,8 @@ namespace Janus.Windows.CalendarCombo
 					day = ownerShape.GetDay (row, column);
 					
 					// Only a shown day equal to the selected date gets the selected style, and not
-					// while the clear button has set selectedDayWithForeColor.
-					if(day.Date==this._selDate && !this.selectedDayWithForeColor && day.GetDayShow())
+					// while the clear button has set nullSelected.
+					if(day.Date==this._selDate && !this.nullSelected && day.GetDayShow())
                         todayDay = true;
                     else
                         todayDay = false;
@@ -2049,7 +2049,7 @@ namespace Janus.Windows.CalendarCombo
             {
                 // The flag is cleared on every assignment, even when the date is unchanged, so the
                 // selected day is painted as selected again.
-                this.selectedDayWithForeColor = false;
+                this.nullSelected = false;
                 if (this._selDate != value.Date)
                 {
 					this._selDate = value.Date;
@@ -2802,7 +2802,7 @@ namespace Janus.Windows.CalendarCombo
         /// </summary>
         void OnNullButtonClick ()
         {
-            this.selectedDayWithForeColor = true;
+            this.nullSelected = true;
             if (this.dropOwner is CalendarCombo)
             {
                 CalendarCombo tmp = (CalendarCombo) this.dropOwner;
@@ -2814,10 +2814,10 @@ namespace Janus.Windows.CalendarCombo
                 this.UnDrop(false);
         }
 
-        internal bool SelectedDateWithForeColor
+        internal bool NullSelected
         {
-            get { return this.selectedDayWithForeColor; }
-            set { this.selectedDayWithForeColor = value; }
+            get { return this.nullSelected; }
+            set { this.nullSelected = value; }
         }
 
         internal bool GoTodayHeader
