@@ -55,8 +55,8 @@ namespace Janus.Windows.CalendarCombo
 			this.nullButtonShape = new FooterButton();
 			this.todayButtonText = "Today";
 			this.nullButtonText = "None";
-			this.dayLeftMonth = todayButtonText;
-			this.dayRightMonth = nullButtonText;
+			this.todayButtonCaption = todayButtonText;
+			this.nullButtonCaption = nullButtonText;
 			this.goTodayFooter = true;
 
 			this.dropDownControl = CreateDefaultDropDownControl();
@@ -222,7 +222,7 @@ namespace Janus.Windows.CalendarCombo
 		internal void SetTodayButtonText(string value)
 		{
 			this.todayButtonText = value;
-			SetdayLeftMonth(value);
+			SetTodayButtonCaption(value);
 			Invalidate();
 		}
 
@@ -234,7 +234,7 @@ namespace Janus.Windows.CalendarCombo
 		internal void SetNullButtonText(string value)
 		{
 			this.nullButtonText = value;
-			SetdayRightMonth(value);
+			SetNullButtonCaption(value);
 			Invalidate();
 		}
 

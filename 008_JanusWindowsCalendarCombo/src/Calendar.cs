@@ -100,8 +100,8 @@ namespace Janus.Windows.CalendarCombo
 		FooterButton pressedFooterButton;
 		// Indica si el control se muestra como un drop-down control
 		internal bool droppedDownControl;
-		string dayLeftMonth;
-		string dayRightMonth;
+		string todayButtonCaption;
+		string nullButtonCaption;
 		// no date selected: set by the None button and for a null value
 		bool nullSelected;
 		bool goTodayHeader;
@@ -892,17 +892,17 @@ namespace Janus.Windows.CalendarCombo
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
 							dropDownVisualStyle.DrawBackgroundShape(graphics,this.todayButtonShape.bounds,this.todayButtonShape.bounds,this.todayButtonShape.BackColor,this.todayButtonShape.BackColor2,Enabled,false,true,false);
-							this.DrawBorder(graphics, this.DayLeftMonth, this.todayButtonShape.bounds);
+							this.DrawBorder(graphics, this.TodayButtonCaption, this.todayButtonShape.bounds);
 
 						}
 						else
 						{
-							XPButtonPainter.DrawShape(graphics, this.todayButtonShape.bounds, this.HeaderFont, this.dayLeftMonth,this.todayButtonShape.BackColor,this.todayButtonShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.todayButtonShape.bounds, this.HeaderFont, this.todayButtonCaption,this.todayButtonShape.BackColor,this.todayButtonShape.BackColor2);
 						}
 					}
 					else
 						this.todayButtonShape.RenderText(graphics,
-															this.dayLeftMonth, this.HeaderFont,
+															this.todayButtonCaption, this.HeaderFont,
 															this.GetGlobalControlStyle(),
 															RightToLeft == RightToLeft.Yes);
 
@@ -912,16 +912,16 @@ namespace Janus.Windows.CalendarCombo
 						if(this.visualStyle == Janus.Windows.CalendarCombo.VisualStyle.Office2003)
 						{
 							dropDownVisualStyle.DrawBackgroundShape(graphics,this.nullButtonShape.bounds,this.nullButtonShape.bounds,this.nullButtonShape.BackColor,this.nullButtonShape.BackColor2,Enabled,false,true,false);
-							this.DrawBorder(graphics, this.DayRightMonth, this.nullButtonShape.bounds);
+							this.DrawBorder(graphics, this.NullButtonCaption, this.nullButtonShape.bounds);
 						}
 						else
 						{
-							XPButtonPainter.DrawShape(graphics, this.nullButtonShape.bounds, this.HeaderFont, this.DayRightMonth,this.nullButtonShape.BackColor,this.nullButtonShape.BackColor2);
+							XPButtonPainter.DrawShape(graphics, this.nullButtonShape.bounds, this.HeaderFont, this.NullButtonCaption,this.nullButtonShape.BackColor,this.nullButtonShape.BackColor2);
 						}
 					}
 					else
 						nullButtonShape.RenderText(graphics,
-															this.dayRightMonth, this.HeaderFont,
+															this.nullButtonCaption, this.HeaderFont,
 															this.GetGlobalControlStyle(),
 															RightToLeft == RightToLeft.Yes);
 			
@@ -2738,24 +2738,24 @@ namespace Janus.Windows.CalendarCombo
             }
         }
 
-		internal string DayLeftMonth
+		internal string TodayButtonCaption
 		{
-			get { return this.dayLeftMonth; }
+			get { return this.todayButtonCaption; }
 		}
 
-        internal void SetdayLeftMonth(string day)
+        internal void SetTodayButtonCaption(string text)
 		{
-			this.dayLeftMonth = day;
+			this.todayButtonCaption = text;
 		}
 
-		internal string DayRightMonth
+		internal string NullButtonCaption
 		{
-			get { return this.dayRightMonth; }
+			get { return this.nullButtonCaption; }
 		}
 
-        internal void SetdayRightMonth(string day)
+        internal void SetNullButtonCaption(string text)
 		{
-			this.dayRightMonth = day;
+			this.nullButtonCaption = text;
 		}
 
         /// <summary>
