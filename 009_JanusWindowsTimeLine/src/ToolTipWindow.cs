@@ -352,12 +352,6 @@ namespace Janus.Windows.TimeLine
             // off and starts fully opaque.
             if (this.IsLayered && this.slowTransition)
             {
-                if (this.tTransition == null)
-                {
-                    this.tTransition = new Timer();
-                    this.tTransition.Interval = 70;
-                    this.tTransition.Tick += new EventHandler(this.TransitionTimerTick);
-                }
                 this.tTransition.Start();
             }
             else if (this.IsLayered)
@@ -493,8 +487,6 @@ namespace Janus.Windows.TimeLine
                 try
                 {
                     this.tTransition.Stop();
-                    this.tTransition.Dispose();
-                    this.tTransition = null;
                 }
                 catch { }
             }
