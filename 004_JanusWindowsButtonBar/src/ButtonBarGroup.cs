@@ -186,9 +186,8 @@ namespace Janus.Windows.ButtonBar
 			if (this.tag != null)
 			{
 				if (this.tag.GetType().IsEnum)
-					info.AddValue(global::b.a("ᒽᓊᓐᒽᓢᓙᓎᒷᓊᓖᓎ"), this.tag.GetType().FullName);
-				if (this.tag.GetType().IsEnum)
 				{
+					info.AddValue(global::b.a("ᒽᓊᓐᒽᓢᓙᓎᒷᓊᓖᓎ"), this.tag.GetType().FullName);
 					int value = (int)this.tag;
 					info.AddValue(global::b.a("ᒽᓊᓐ"), this.tag);
 				}

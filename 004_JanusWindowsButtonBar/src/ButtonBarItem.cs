@@ -816,9 +816,6 @@ namespace Janus.Windows.ButtonBar
 				if (Tag.GetType().IsEnum)
 				{
 					info.AddValue("ValueTypeName", Tag.GetType().FullName);
-				}
-				if (Tag.GetType().IsEnum)
-				{
 					int i = (int) Tag;
 					info.AddValue("Value", Tag);
 				}
