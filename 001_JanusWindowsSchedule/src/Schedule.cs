@@ -779,7 +779,7 @@ namespace Janus.Windows.Schedule
 				{
 					currentTimeTimer = new Timer();
 					currentTimeTimer.Tick += this.OnCurrentTimeTimerTick;
-					currentTimeTimer.Interval = (int)new TimeSpan(600000000).TotalMilliseconds;
+					currentTimeTimer.Interval = (int)TimeSpan.FromMinutes(1).TotalMilliseconds;
 					currentTimeTimer.Enabled = true;
 					return;
 				}
