@@ -40,8 +40,8 @@ namespace Janus.Windows.ExplorerBar.Design
 
                     IComponentChangeService changeSvc =
                            (IComponentChangeService)provider.GetService(typeof(IComponentChangeService));
-                    // Get the current component's property descriptor
-                    PropertyDescriptor desc = TypeDescriptor.GetProperties(this)["ExplorerBar"];
+                    // The Groups descriptor of the ExplorerBar being edited, as ButtonBar's GroupEditor looks it up
+                    PropertyDescriptor desc = TypeDescriptor.GetProperties(context.Instance)["Groups"];
                     if (changeSvc != null)
                     {
                         // Alert the design host that you're about to make changes
