@@ -141,6 +141,9 @@ namespace Janus.Windows.ExplorerBar
 			List.Insert(index, group);
 			group.collection = this;
 
+			if (group.Container)
+				OnAddContainerGroup(group);
+
 			SetIndex();
 		}
 		internal void OnRemoveContainerGroup(ExplorerBarGroup group)
