@@ -148,19 +148,20 @@ Public Class Ping
             Do
                 If (mSocket.Available > 0) Then
                     mStopTick = Environment.TickCount
-                    ' Any nonzero read counts as a reply; the received bytes are not inspected.
+                    ' Only an echo reply from the destination carrying our identifier counts as a reply.
                     lReturnCode = mSocket.ReceiveFrom(mRecvBuf, 256, SocketFlags.None, SourceEndPoint)
 
                     If (lReturnCode = -1) Then
                         pingHostName &= "Error receiving data"
                         Successful = True
-                    ElseIf (lReturnCode > 0) Then
+                    ElseIf (lReturnCode > 0) AndAlso isEchoReply(mRecvBuf, lReturnCode) AndAlso _
+                        CType(SourceEndPoint, IPEndPoint).Address.Equals(DestIPEndPoint.Address) Then
                         pingHostName = ""
                         Successful = True
                     End If
                 End If
                 i += 1
-            Loop While Not Successful And ((Environment.TickCount - mStartTick) < 1001 Or i < 4)
+            Loop While Not Successful And ((Environment.TickCount - mStartTick) < If(pTimeOut > 0, pTimeOut + 1, 1001) Or i < 4)
 
             If (Not Successful) Then
                 pingHostName &= "Error: Reply from " & sConvert & " timed out"
@@ -175,6 +176,12 @@ Public Class Ping
                 mSocket = Nothing
             End If
         End Try
+    End Function
+
+    Private Function isEchoReply(ByVal buf() As Byte, ByVal length As Integer) As Boolean
+        Dim ihl As Integer = (buf(0) And &HF) * 4
+        If (length < ihl + 8) Then Return False
+        Return buf(ihl) = 0 AndAlso buf(ihl + 4) = mSendBuf(4) AndAlso buf(ihl + 5) = mSendBuf(5)
     End Function
 
     Private Function buildPacket() As Byte()
