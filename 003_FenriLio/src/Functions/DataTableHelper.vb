@@ -250,10 +250,10 @@ Public Class DataTableHelper
 
         If UCs <> "" Then
             vals = Split(UCs, ",")
-            ' When the number of values equals the row count, the table is assumed to hold them
-            ' all and nothing is checked or added. Values go through CInt, so a non-integer entry
+            ' Every value is checked against the table, whatever the row count, and added when
+            ' absent. Values go through CInt, so a non-integer entry
             ' throws. Returns True only if at least one masked row was added.
-            If UBound(vals) <> dt.Rows.Count - 1 Then
+            If UBound(vals) >= 0 Then
                 For i = 0 To UBound(vals)
                     ok = False
                     For j = 0 To dt.Rows.Count - 1
