@@ -30,6 +30,7 @@ namespace Microsoft.Office.Interop.Excel
         public Worksheet ActiveSheet => ActiveWorkbook?.ActiveSheet;
         public Sheets Worksheets => ActiveWorkbook.Worksheets;
         public Range Range(object Cell1, object Cell2 = null) => ActiveSheet.Range(Cell1, Cell2);
+        public void Quit() => Workbooks.Close();
     }
 
     public class Workbooks

@@ -36,7 +36,7 @@ Public Class Document
     ''' reported as False.
     ''' </summary>
     Public Shared Function CreateFolder(ByVal Path As String) As Boolean
-        If Not DirExists(Path) Then
+        If Not String.IsNullOrEmpty(Path) AndAlso Not DirExists(Path) Then
             System.IO.Directory.CreateDirectory(Path)
         End If
         Return True
@@ -76,6 +76,9 @@ Public Class Document
     Public Shared Function RenameFile(ByVal SourcePath As String, ByVal DestinationPath As String, Optional ByVal overwrite As Boolean = False) As Boolean
         'Make Sub folders if they don't already exist
         CreateFolder(GetDirFromFullPath(DestinationPath))
+        If overwrite AndAlso FileExists(DestinationPath) AndAlso Not String.Equals(System.IO.Path.GetFullPath(SourcePath), System.IO.Path.GetFullPath(DestinationPath), StringComparison.OrdinalIgnoreCase) Then
+            System.IO.File.Delete(DestinationPath)
+        End If
         System.IO.File.Move(SourcePath, DestinationPath)
         Return True
     End Function
@@ -213,9 +216,9 @@ Public Class Document
 
         dl = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
         dl2 = InStrRev(path, ".")
-        ' With no dot, the name runs to the end of the string. Example: "C:\a\b.txt" gives dl = 5
+        ' With no dot in the file name, the name runs to the end of the string. Example: "C:\a\b.txt" gives dl = 5
         ' and dl2 = 7, so Mid(path, 6, 1) = "b".
-        If dl2 = 0 Then dl2 = Len(path) + 1
+        If dl2 = 0 Or dl2 < dl Then dl2 = Len(path) + 1
         nm = Mid(path, dl + 1, dl2 - (dl + 1))
         Return nm
     End Function
