@@ -44,8 +44,10 @@ Public Class Files
 
         Try
             objReader = New StreamReader(FullPath)
-            strContents = objReader.ReadToEnd()
-            objReader.Close()
+            Using objReader
+                strContents = objReader.ReadToEnd()
+                objReader.Close()
+            End Using
             Return strContents
         Catch Ex As Exception
             ErrInfo = Ex.Message
@@ -63,8 +65,10 @@ Public Class Files
         Try
             Document.CreateFolder(Global.FenriLio.Functions.Document.GetDirFromFullPath(FullPath))
             objReader = New StreamWriter(FullPath, append)
-            objReader.Write(strData)
-            objReader.Close()
+            Using objReader
+                objReader.Write(strData)
+                objReader.Close()
+            End Using
             bAns = True
         Catch Ex As Exception
             ErrInfo = Ex.Message
