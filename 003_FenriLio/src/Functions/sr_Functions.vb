@@ -115,7 +115,7 @@ Public Class SQLFormat
                                     expression = expression & IIf(expression = "", "", ",") & astr(ctr)
                                 End If
                             Next
-                            expression = "'" & Replace(expression, ",", "','") & "'"
+                            If expression <> "" Then expression = "'" & Replace(expression, ",", "','") & "'"
                         Case eDataType.eNumber
                             astr = Split(expression, ",")
                             expression = ""
@@ -126,7 +126,7 @@ Public Class SQLFormat
                                     expression = expression & IIf(expression = "", "", ",") & Val(astr(ctr))
                                 End If
                             Next
-                            expression = "'" & Replace(expression, ",", "','") & "'"
+                            If expression <> "" Then expression = "'" & Replace(expression, ",", "','") & "'"
                     End Select
                     If expression <> "" Then
                         expression = fieldname & " IN (" & expression & ")"
