@@ -127,7 +127,12 @@ Public Class ActionPlan
                 ' discards unsaved edits in the other rows.
                 sql = "DELETE FROM tblActionPlanTemplateItems WHERE ActionPlanTemplateItemUC = " & TemplateItemUC
                 ExecuteSQL(sql)
-                LoadActionPlanGridex(CurrTemplateUC, lstActionPlans.Text)
+                If NewPlan Then
+                    LoadActionPlanGridex(CurrTemplateUC, txtActionPlan.Text)
+                    txtActionPlan.Enabled = True
+                Else
+                    LoadActionPlanGridex(CurrTemplateUC, lstActionPlans.Text)
+                End If
             End If
         End If
     End Sub
@@ -146,6 +151,11 @@ Public Class ActionPlan
         ' other path returns True.
         If txtActionPlan.Text = "" Then
             StandardMissingInfo("Please enter a Plan Name!")
+            Exit Function
+        End If
+
+        If HasExportRowWithoutOffset() Then
+            StandardWarning("Before you can export an appointment, you must enter an Offset and Offset Type!", "TalneVio")
             Exit Function
         End If
 
@@ -172,6 +182,20 @@ Public Class ActionPlan
         SavedOK = True
         Return SavedOK
 
+    End Function
+
+    Private Function HasExportRowWithoutOffset() As Boolean
+        gexActionPlans.UpdateData()
+        For RowIndex As Integer = 0 To gexActionPlans.RowCount - 1
+            With gexActionPlans.GetRow(RowIndex)
+                If (.Cells("Export Appt").Text <> "" AndAlso .Cells("Export Appt").Text <> "False") _
+                    AndAlso (Not IsNumeric(.Cells("Offset").Text) OrElse CType(.Cells("Offset").Text, Integer) = 0) _
+                    AndAlso .Cells("Offset Type").Text = "" Then
+                    Return True
+                End If
+            End With
+        Next
+        Return False
     End Function
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
@@ -396,11 +420,12 @@ Public Class ActionPlan
             NewEvent = e.Value & ""
             ' Send Email and Create Document may appear many times. Any other event must be unique
             ' among the other rows.
-            If NewEvent <> e.InitialValue & "" And NewEvent <> "Send Email" And NewEvent <> "Create Document" Then
-                If FindInGridex(gexActionPlans, "Event", NewEvent, GetSelectedCellRowNum(gexActionPlans), False, False) = True Then
+            If NewEvent <> e.InitialValue & "" Then
+                If (NewEvent <> "Send Email" And NewEvent <> "Create Document") AndAlso FindInGridex(gexActionPlans, "Event", NewEvent, GetSelectedCellRowNum(gexActionPlans), False, False) = True Then
                     DuplicateInfo("An Processing Schedule entry for '" & NewEvent & "' already exists in the List!  Please correct!")
                     e.Value = e.InitialValue
                     e.Cancel = True
+                    Exit Sub
                 End If
 
                 ' The linked document or email depends on the event, so choosing a different event
