@@ -548,7 +548,7 @@ Public Class PropertiesSubFolder
         ' Reassigning the WithEvents field moves the SelectionChanged hookup to the grid now
         ' in use. It runs after both the create and the refresh paths, so the handler follows
         ' a newly created view.
-        PropertiesGridex = CType(mContentViewControl, PropertiesGridEXView).GridEX
+        If Not mContentViewControl Is Nothing Then PropertiesGridex = CType(mContentViewControl, PropertiesGridEXView).GridEX
 
         If Not progressWasOn Then
             TalneVioApp.MainForm.HideProgressBar()
