@@ -337,9 +337,10 @@ Public Class AppointmentsForm
             If infoText.Length > 0 Then
                 ' Each extra line of warning text grows the panel by one label height minus 4.
                 pnlInfo.Height += (lblInfo.Height - 4)
-                infoText += "  This appointment occurs in the past"
+            End If
+            infoText += "  This appointment occurs in the past"
 
-            Else
+        Else
                 Dim co As Janus.Windows.Schedule.ScheduleAppointmentOwner = Nothing
                 ' The calendar holds the owners its items carry; without the chosen one, every
                 ' appointment of the range is looked at.
@@ -356,7 +357,6 @@ Public Class AppointmentsForm
                     End If
                     infoText += "  Conflicts with another appointment in your Calendar"
                 End If
-            End If
         End If
 
         If infoText.Length = 0 Then
@@ -530,6 +530,9 @@ Public Class AppointmentsForm
             End If
         Catch ex As Exception
             HandleError(ex, "")
+            TalneVioApp.ab.SavingAppointment = False
+            mHasChanged = True
+            closeForm = False
         End Try
 
         If closeForm Then
@@ -648,7 +651,7 @@ Public Class AppointmentsForm
         End Try
     End Sub
 
-    Private Sub jsccEndTime_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles jsccEndTime.CheckedChanged
+    Private Sub jsccEndTime_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles jsccEndTime.ValueChanged
         Try
             If Not mInitialized Then Return
             ' An end time before the start time is reset to start plus the duration. Otherwise the
