@@ -337,7 +337,7 @@ Public Class AppointmentsView
                 "tblAppointments.Deleted = 0 and ARU.UserID_FK = @UserID " & _
                 "UNION ALL  " & _
                 "SELECT 'ToDo' as ItemType, tblToDoItems.DueDateTime as DueDate, tblToDoItems.ToDoItemUC as AppointmentsUC, tblToDoItems.PriorityUC_FK as PriorityUC_FK, " & _
-                "TRU.ToDoItemReminderDateTime as StartDateTime, dateadd(mi, 10, tblToDoItems.ReminderDateTime) as EndDateTime, " & _
+                "TRU.ToDoItemReminderDateTime as StartDateTime, dateadd(mi, 10, TRU.ToDoItemReminderDateTime) as EndDateTime, " & _
                 "'' as AllDayEvent, 'To Do Reminder: ' + tblToDoItems.Subject as Subject, tblToDoItems.Notes as Notes, tblToDoItems.Completed as Completed, " & _
                 "TRU.ToDoItemReminderPopUp as ReminderPopUp, TRU.ToDoItemReminderEmail as ReminderEmail, tblToDoItems.WhoEntered as WhoEntered, " & _
                 "tblToDoItems.WhoModified as WhoModified, tblToDoItems.DateTimeEntered as DateTimeEntered, tblToDoItems.DateTimeModified as DateTimeModified, tblToDoItems.Private as Private, " & _
