@@ -86,8 +86,8 @@ Public Class CPBuyerInvestorComCalcControl
     End Property
 
     Private Sub CalculateMaxPurchasePrice()
-        ' A zero or blank down payment or LTV clears the result instead of computing it.
-        If (Val(txtDownPayment.Value) <> 0) And (Val(txtMaxLTV.Value) <> 0) Then
+        ' A zero or blank down payment or LTV, or an LTV of 100 or more, clears the result instead of computing it.
+        If (Val(txtDownPayment.Value) <> 0) And (Val(txtMaxLTV.Value) <> 0) And (Val(txtMaxLTV.Value) < 100) Then
             ' Max price is the down payment divided by the share the loan does not cover, so
             ' 25,000 down at 75 LTV gives 25,000 / 25 * 100 = 100,000.
             txtMaxPurchasePrice.Text = Val(txtDownPayment.Value) / (100 - Val(txtMaxLTV.Value)) * 100
