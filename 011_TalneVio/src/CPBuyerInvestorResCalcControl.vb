@@ -180,7 +180,11 @@ Public Class CPBuyerInvestorResCalcControl
 
         ' Dividing by the LTV fraction gives the price this mortgage finances; 200,000 at 80 gives
         ' 250,000.
-        txtBasedOnMtgLTV.Value = MaxMortgage / (txtLTV.Value / 100)
+        If txtLTV.Value > 0 Then
+            txtBasedOnMtgLTV.Value = MaxMortgage / (txtLTV.Value / 100)
+        Else
+            txtBasedOnMtgLTV.Value = 0
+        End If
 
     End Sub
 
