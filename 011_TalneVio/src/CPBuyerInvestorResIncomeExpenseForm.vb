@@ -144,6 +144,7 @@ Partial Public Class CPBuyerInvestorResIncomeExpenseForm
     Private Sub CPBuyerInvestorResCalcForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         CloseForm(True)
+        If DataChangeFlag = True Then e.Cancel = True
 
     End Sub
 
