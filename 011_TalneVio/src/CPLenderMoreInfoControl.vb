@@ -255,9 +255,9 @@ Public Class CPLenderMoreInfoControl
             Dim grdExRow As Janus.Windows.GridEX.GridEXRow
             grdExRow = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(Me.gexClosingCosts, False)
 
-            ' The grid row's RowIndex is used as the index into the table's Rows, so this relies
-            ' on the grid showing rows in table order.
-            CType(gexClosingCosts.DataSource, DataTable).Rows.Item(grdExRow.RowIndex).Delete()
+            ' The grid row's bound DataRowView gives the table row, whatever order the grid shows
+            ' rows in.
+            CType(grdExRow.DataRow, DataRowView).Row.Delete()
 
             gexClosingCosts.Refetch()
 
