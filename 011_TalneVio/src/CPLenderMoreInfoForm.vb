@@ -56,6 +56,7 @@ Public Class CPLenderMoreInfoForm
     ''' </summary>
     Private Sub CPLenderMoreInfoForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         CloseForm(True)
+        e.Cancel = Me.LenderMoreInfoControl1.DidDataChange
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
