@@ -96,7 +96,7 @@ Public Class CPReverseSearchForm
         obj.ResComChanged(Nothing, False)
         obj.initialized = False
 
-        obj.Text = obj.Text & " - Find " & FenriLio.Enums.GetABookClassTypeNameFromEnum(CInt(Val(profiletype))) & " For " & prop.PropertyFileAsName
+        obj.Text = obj.Text.Split(New String() {" - Find "}, StringSplitOptions.None)(0) & " - Find " & FenriLio.Enums.GetABookClassTypeNameFromEnum(CInt(Val(profiletype))) & " For " & prop.PropertyFileAsName
 
         Dim fin As ZallaLix.clsDealFinancing
         Dim bro As ZallaLix.clsDealBrokerage
@@ -442,8 +442,8 @@ Public Class CPReverseSearchForm
         ' index in selectedindexes is  row indexes, not corresponding datarow indexes
         Dim row As Janus.Windows.GridEX.GridEXRow = TheApp.Functions.GridEx.GetSelectedRow(gexResults, False)
         ' row data in INC row index
-        'using rowindex (in gridex) worked -probably not desirable, but it's how commonly things are done
-        CType(gexResults.DataSource, DataTable).Rows(row.RowIndex).Delete()
+        'the data row bound to the grid row is deleted, so sorting or grouping does not change which profile is removed
+        CType(row.DataRow, DataRowView).Row.Delete()
         ' Without AcceptChanges the deleted row stays in the table with a Deleted state; this
         ' removes it before the grid is refetched.
         CType(gexResults.DataSource, DataTable).AcceptChanges()
