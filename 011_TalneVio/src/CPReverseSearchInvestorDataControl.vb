@@ -374,6 +374,7 @@ Public Class CPReverseSearchInvestorDataControl
 
             _temp.CapRate = txtCapRate.Value
             _temp.InvestmentTypeUC_FK = TalneVio.Global.Functions.ComboBox.GetComboSelectionValue(cmbInvestmentType)
+            _temp.CashOnCash = txtCashOnCash.Value
             _temp.Units = txtUnits.Value
             _temp.IRR = txtIRR.Value
             _temp.AmountToInvest = txtAmountToInvest.Value
