@@ -10,7 +10,7 @@ Partial Public Class CPReverseSearchLenderDataControl
 #Region " Public Methods "
 
 	Public Overrides Sub FillProfileSearch()
-		If (Profile Is Nothing) Then ClearInfo()
+		If (Profile Is Nothing) Then ClearInfo() : Return
 
 		' Concatenating with "" turns a Nothing value into an empty string, so the text box is
 		' never given Nothing. The same pattern is used for every field below.
