@@ -52,6 +52,8 @@ Public Class CPTenantComCalcForm
     Private Sub CPTenantComCalcForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' True skips Close and Dispose, since the form is already closing.
         CloseForm(True)
+        ' A Cancel answer leaves the change flag set, so the form stays open.
+        e.Cancel = TenantComCalcControl1.DidDataChange
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
