@@ -52,9 +52,9 @@ Public Class CashOnCashCalculatorView
         AddHandler txtInterestRate.ValueChanged, AddressOf Me.CalculatePrincipalReduction
     End Sub
     Private Sub txtROIMonthlyPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Annual is filled from monthly only while annual is still zero, so a typed annual figure
-        ' is never replaced. Val(x & "") turns an empty Value into 0.
-        If Functions.Misc.GetActiveControl(Me) IsNot txtROIAnnualPI And Val(txtROIMonthlyPI.Value & "") <> 0 And Val(txtROIAnnualPI.Value & "") = 0 Then
+        ' Annual is filled from monthly unless the user is typing in annual, so a typed annual
+        ' figure is never replaced mid-edit. Val(x & "") turns an empty Value into 0.
+        If Functions.Misc.GetActiveControl(Me) IsNot txtROIAnnualPI And Val(txtROIMonthlyPI.Value & "") <> 0 Then
             Dim sResult As String
             sResult = SRBusinessLogic.SRBLFinancialCalculations.CalculateAnnualPandI(txtROIMonthlyPI.Value)
             sResult = FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(sResult)
@@ -65,6 +65,7 @@ Public Class CashOnCashCalculatorView
                 txtROIAnnualPI.Value = Val(sResult)
             End If
         End If
+        CalculateNetCashReturn(sender, e)
     End Sub
 
     Private Sub txtROIAnnualPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
