@@ -171,7 +171,7 @@ Public Class ChooseControl
             cmdRemoveAll.Enabled = cmdRemove.Enabled
         End If
         ' Only the single add button is blocked at the limit.
-        If Not Limit = 0 And gexChosen.RowCount = Limit Then
+        If Not Limit = 0 And gexChosen.RowCount >= Limit Then
             cmdAdd.Enabled = False
         End If
         ' Selecting the first row makes the next single move act on it.
@@ -194,7 +194,7 @@ Public Class ChooseControl
         If cmdAddOrRemove.Text = "->" Then
             cmdAdd_Click(sender, e)
             cmdAddOrRemove.Text = "<-"
-        Else
+        ElseIf Not DisableRemoveButtons Then
             cmdRemove_Click(sender, e)
             cmdAddOrRemove.Text = "->"
         End If
