@@ -108,11 +108,11 @@ Public Class ClosingCostsForm
         If e.Column.Key = "Amount" Then
             'Calculate new total if makes sense
             Dim NewCostString As String = Functions.GridEx.GetSelectedCellValue(gexClosingCosts, "Amount", True, True)
-            ' A zero or non-numeric amount leaves the displayed total as it was.
+            ' A zero or non-numeric amount also recalculates, so a cleared amount drops out of the total.
             If Val(Functions.DataFormat.GetOnlyNumbersAndDecimal(NewCostString)) <> 0 Then
                 CalculateTotalClosingCosts()
             Else
-                'Don't Recalculate
+                CalculateTotalClosingCosts()
             End If
         End If
         ' Every edit, not only amount changes, flags the row in the hidden column and enables
@@ -149,8 +149,8 @@ Public Class ClosingCostsForm
         If MsgBoxes.StandardQuestion("Are you sure you want to delete?" & vbCrLf & "(You will not be able to  undo this operation.)", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Delete?") <> MsgBoxResult.Yes Then Exit Sub
         Dim CurrenctRow As Janus.Windows.GridEX.GridEXRow
         CurrenctRow = Functions.GridEx.GetSelectedRow(gexClosingCosts, False)
-        ' This relies on the grid row's index matching the row's position in the table.
-        ClosingCostscoldatatable.Rows(CurrenctRow.RowIndex).Delete()
+        ' The grid row's bound data row is deleted, whatever its position in the table.
+        DirectCast(CurrenctRow.DataRow, DataRowView).Row.Delete()
         gexClosingCosts.Refetch()
         Activate_Save(Nothing, Nothing)
         CalculateTotalClosingCosts()
