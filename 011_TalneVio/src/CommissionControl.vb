@@ -69,6 +69,12 @@ Public Class CommissionControl
             lblPercentValue.Text = Val(0) & "%"
             lblTotalThirdPartyAmount.Text = Format(0, "$#,##0.00")
             lblBrokerTotalAmount.Text = Format(0, "$#,##0.00")
+
+            txtBusinessAmount.Text = Val(0)
+            txtFeeAmount.Text = Val(0)
+            txtFeePercent.Text = Val(0)
+            txtTotalThirdParty.Text = Val(0)
+            txtTotalInternalSplits.Text = Val(0)
         End If
     End Sub
 
