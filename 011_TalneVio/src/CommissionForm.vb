@@ -601,11 +601,14 @@ Public Class CommissionForm
                 ' The fee value the user typed is kept and the other one is derived from the new
                 ' business amount. Example: a 2% fee on a new amount of 500,000 gives a 10,000
                 ' fee.
+                CodeCall = True
                 If UserEnteredFeeValue = eEnteredValueTypes.eAmount Then
                     CalculateFeePercentFromAmount()
                 ElseIf UserEnteredFeeValue = eEnteredValueTypes.ePercent Then
                     CalculateFeeAmountFromPercent()
                 End If
+                CodeCall = False
+                Activate_Save()
 
                 ' Split rows are then recomputed against the new fee.
                 ValidateGridex()
@@ -1627,6 +1630,7 @@ Public Class CommissionForm
                 Case eValidationErrors.eCommissionSplitsExceedFee
                     lblWarning.Text = "Total commission splits exceed the commission amount."
                 Case eValidationErrors.eInternalAmountsExceedTotal
+                    lblWarning.Text = "Broker commission splits exceed the commission remaining after third party splits."
                 Case eValidationErrors.eInternalPercentsExceed100
                     lblWarning.Text = "Broker commission split percents exceed 100%."
                 Case eValidationErrors.eThirdPartyAmountsExceedTotal
@@ -1707,6 +1711,7 @@ Public Class CommissionForm
         ' row.
         gx.Refetch()
         ValidateGridex()
+        Activate_Save()
 
     End Sub
 #End Region
