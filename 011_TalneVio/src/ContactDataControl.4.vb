@@ -171,24 +171,23 @@ Partial Public Class ContactDataControl
     Public Sub ListAddresses()
         Dim i As Integer
         Dim k As Integer
+        Dim loc As ZallaLix.clsAddressBookLocation
 
         ' Markers are only drawn when editing is allowed and the menu exists.
         If Me.AllowEdit And Not Me.contextMenuAddress Is Nothing Then
             TalneVio.Global.Functions.Dropdown.ClearPictureFromAllContextMenu(Me.contextMenuAddress)
 
-            ' Each pass reassigns myContactLocation, so after the loop it refers to the last
-            ' location read rather than the one on display.
+            ' Each pass reads into a local, so myContactLocation keeps the location on display.
             For k = 0 To Me.myContact.GetLocationCount - 1
 
-                Me.myContactLocation = New ZallaLix.clsAddressBookLocation
-                Me.myContactLocation = Me.myContact.GetLocationData(k)
+                loc = Me.myContact.GetLocationData(k)
 
-                If Me.myContactLocation.IsNotEmpty Then
+                If loc.IsNotEmpty Then
 
                     ' The menu item index is the position of the location's description in
                     ' AddressLabelNames, so both lists must keep the same order.
                     For i = 0 To Me.AddressLabelNames.Count - 1
-                        If myContactLocation.Description = Me.AddressLabelNames(i) Then
+                        If loc.Description = Me.AddressLabelNames(i) Then
                             TalneVio.Global.Functions.Dropdown.AddPictureToContextMenu(Me.contextMenuAddress, i, Me.ImageList1.Images(0))
                         End If
                     Next i
@@ -593,7 +592,8 @@ Partial Public Class ContactDataControl
         Dim emailOptionsForm As New frmEmailOptions
         ' A CurrentEmailNum of 0 means no address was chosen yet, so the first one is used.
         If Me.CurrentEmailNum = 0 Then Me.CurrentEmailNum = 1
-        ' This expects a numeric unique code; empty or non-numeric text makes CInt throw.
+        ' A contact without a unique code has no email options to open.
+        If Me.txtHoldUniqueCode.Text = "" Then Exit Sub
         emailOptionsForm.openEmailOptions(frmEmailOptions.comingFromForms.eContact, CInt(Me.txtHoldUniqueCode.Text), Me.txtHoldUniqueCode.Text, 0, "", 0, 0, False, Me.CurrentEmailNum, "")
     End Sub
 
