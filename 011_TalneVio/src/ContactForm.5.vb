@@ -217,6 +217,7 @@ Partial Public Class ContactForm
                     MsgBoxes.DuplicateInfo("An Processing Schedule entry for '" & selectedvalue & "' already exists in the List!  Please correct!")
                     e.Value = e.InitialValue
                     e.Cancel = True
+                    Exit Sub
                 End If
                 ' Changing the event clears the linked document or email in all three columns.
                 TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexActionPlan, "Hidden_ABookActionPlanEMailDocUC_FK", "", True, True)
