@@ -101,7 +101,7 @@ Partial Public Class ContactForm
                     RemoveActionPlanRow(dt, i)
                     ' When Delete takes the row out of Rows, the next row moves into slot i, so
                     ' the index steps back to check that row too.
-                    i = i - 1
+                    If dt.Rows.Count - 1 < j Then i = i - 1
                     ' The count falls after each removal, so the last index is read again.
                     j = dt.Rows.Count - 1
                 End If
