@@ -93,6 +93,7 @@ Public Class CPBuyerInvestorResCalcForm
     Private Sub CPBuyerInvestorResCalcForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'This stops the user from closing with the X and bypassing all checks
         CloseForm(True)
+        e.Cancel = Me.ResidentialCalcControl1.DidDataChange
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
@@ -222,6 +223,7 @@ Public Class CPBuyerInvestorComCalcForm
     Private Sub CPBuyerInvestorResCalcForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'This stops the user from closing with the X and bypassing all checks
         CloseForm(True)
+        e.Cancel = Me.CommercialCalcControl1.DidDataChange
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
