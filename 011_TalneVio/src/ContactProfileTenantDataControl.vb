@@ -21,6 +21,8 @@ Public Class ContactProfileTenantDataControl
     ''' </summary>
     Public Event ChangedItems(ByVal sender As Object, ByVal e As EventArgs)
 
+    Private mbChangeHandlersLoaded As Boolean
+
 #End Region
 
 #Region " Properties "
@@ -408,6 +410,8 @@ Public Class ContactProfileTenantDataControl
     ''' each click, whether or not the choice changed anything.
     ''' </summary>
     Private Sub LoadChangeEventHandlers()
+        If mbChangeHandlersLoaded Then Exit Sub
+        mbChangeHandlersLoaded = True
         AddHandler txtAvailabilityDateFrom.ValueChanged, AddressOf Changed_Items
         AddHandler txtAvailabilityDateTo.ValueChanged, AddressOf Changed_Items
         AddHandler txtComSqFtFrom.ValueChanged, AddressOf Changed_Items
