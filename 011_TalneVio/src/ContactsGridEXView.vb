@@ -35,6 +35,9 @@ Public Class ContactsGridEXView
                 CanEdit = True
             Else
                 oBusinessLogic = New SRBusinessLogic.SRBLAddressBook
+                If GridEX.SelectedItems.Count = 0 Then
+                    Return False
+                End If
                 objSelectedItem = GridEX.SelectedItems(0)
 
                 ' Only the first selected row is checked for edit rights, even though the
