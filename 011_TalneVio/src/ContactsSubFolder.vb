@@ -165,12 +165,19 @@ Public Class ContactsSubFolder
 			' company data is found.
 			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).cmbABookEntityType.SelectedValue = eobj
 			' Only type 2 or eEntity load company details. For any other type the company fields
-			' keep the previous contact's values.
+			' stay empty.
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtCompanyEntityCode.Text = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtCompanyEntityDescription.Text = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).cmbMainContact.SelectedValue = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).cmbMainContact.Text = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtMainContactPhone.Text = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtMainContactEmail.Text = ""
+			CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtCompanyEntityTollFree.Text = ""
 			If eobj = 2 Or TalneVio.Global.Functions.Contact.GetContactEntityTypeUC(ucSelected) = TalneVio.Global.Enums.eABookEntityTypes.eEntity Then
 				Dim dt1 As DataTable
 				dt1 = New DataTable
 				dt1 = dal.GetABookCompanEntityInfo(ucSelected)
-				' With no company row, the company fields keep the previous contact's values.
+				' With no company row, the company fields stay empty.
 				If dt1.Rows.Count > 0 Then
 					CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).cmbABookEntityType.SelectedValue = dt1.Rows.Item(0)("ABookEntityTypeUC_FK") & ""
 					CType(Me.PreviewControl, Global.TalneVio.ContactDataControl).txtCompanyEntityCode.Text = dt1.Rows.Item(0)("ABookCompanyEntityCode") & ""
