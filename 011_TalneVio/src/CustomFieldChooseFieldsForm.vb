@@ -60,6 +60,7 @@ Public Class CustomFieldChooseFieldsForm
             ' it and dispose the form to end ShowDialog.
             selectedfields = ""
             frmCFCF.ShowDialog()
+            frmCFCF.Dispose()
             Return selectedfields
         End If
 
