@@ -23,7 +23,7 @@ Public Class CustomerDataControl
     End Sub
 
     Protected Overrides Sub OnIsAddNewChanged()
-        editCustomerId.ReadOnly = Not IsAddNew
+        editCustomerId.ReadOnly = Not AllowEdit Or Not IsAddNew
     End Sub
 
 	Public Overrides ReadOnly Property PreferredSize() As System.Drawing.Size
