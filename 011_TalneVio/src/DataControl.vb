@@ -65,6 +65,7 @@ Public Class DataControl
             Return mRefreshLists
         End Get
         Set(ByVal Value As Boolean)
+            mRefreshLists = Value
             If (mRefreshLists = True) Then
                 OnRefreshLists()
             End If
