@@ -1376,6 +1376,9 @@ Public Class DatabaseTablesForm
                     End If
 
                     ExecuteSql(sqlupdate)
+                    If newcolname = GetTableStringCode(selectedtable) Then
+                        TalneVio.Global.Functions.GridEx.SetSelectedCellValue(gexSelectedTable, "Hidden_UC", e.Value, True, False)
+                    End If
 
                 Case 1
                     'add a new record
