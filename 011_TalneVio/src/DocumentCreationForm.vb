@@ -82,6 +82,7 @@ Public Class DocumentCreationForm
             ' and no document is created.
             If Val(sDoctemplateUC) = 0 Then
                 [Global].MsgBoxes.StandardMissingInfo("You must select a template to create the document!")
+                Exit Sub
             Else
                 [Global].Functions.Document.NewDocumentFromTemplate(CLng(Val(sDoctemplateUC)), tableuc, CStr(recorduc), True, False, False, True, False)
             End If
