@@ -73,6 +73,7 @@ Public Class DocumentTemplatesWizardForm
                     ' The name is split at the first dot. "Lease.DOC" gives "Lease" and "doc";
                     ' "Lease.v2.doc" gives "Lease" and "v2.doc".
                     i = InStr(newfile, ".")
+                    If i = 0 Then i = Len(newfile) + 1
                     filetype = Mid(newfile, i + 1, Len(newfile) - i + 1)
                     filetype = LCase(filetype)
                     newfile = Mid(newfile, 1, i - 1)
@@ -80,10 +81,10 @@ Public Class DocumentTemplatesWizardForm
                     filenum = 0
                     ' This probes Lease.doc, Lease-1.doc, Lease-2.doc and so on, and takes the
                     ' first name not already present. An existing template is never overwritten.
-                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype) = True
+                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)) = True
                         filenum = filenum + 1
                     Loop
-                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype
+                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)
                 End If
 
                 Dim destinationfile As String = FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile
@@ -158,15 +159,16 @@ Public Class DocumentTemplatesWizardForm
 
                 If FenriLio.PublicVariables.locations.DocTemplates <> filepath Then
                     i = InStr(newfile, ".")
+                    If i = 0 Then i = Len(newfile) + 1
                     filetype = Mid(newfile, i + 1, Len(newfile) - i + 1)
                     filetype = LCase(filetype)
                     newfile = Mid(newfile, 1, i - 1)
 
                     filenum = 0
-                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype) = True
+                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)) = True
                         filenum = filenum + 1
                     Loop
-                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype
+                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)
                 End If
 
                 Dim destinationfile As String = FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile
@@ -211,15 +213,16 @@ Public Class DocumentTemplatesWizardForm
 
                 If FenriLio.PublicVariables.locations.DocTemplates <> filepath Then
                     i = InStr(newfile, ".")
+                    If i = 0 Then i = Len(newfile) + 1
                     filetype = Mid(newfile, i + 1, Len(newfile) - i + 1)
                     filetype = LCase(filetype)
                     newfile = Mid(newfile, 1, i - 1)
 
                     filenum = 0
-                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype) = True
+                    Do While FenriLio.Functions.Document.FileExists(FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)) = True
                         filenum = filenum + 1
                     Loop
-                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & "." & filetype
+                    newfile = newfile & IIf(filenum = 0, "", "-" & filenum) & IIf(filetype = "", "", "." & filetype)
                 End If
 
                 Dim destinationfile As String = FenriLio.PublicVariables.locations.DocTemplates & "\" & newfile
