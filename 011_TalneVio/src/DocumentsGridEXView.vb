@@ -179,10 +179,12 @@ NextIteration:
         Try
             Edit()
         Catch ex As System.ComponentModel.Win32Exception
-            ' Only a Win32Exception whose message contains this text shows a message. Any other
-            ' Win32Exception ends here without one.
+            ' Only a Win32Exception whose message contains this text shows this message. Any other
+            ' Win32Exception goes to the standard error handler.
             If InStr(ex.Message, "No application is associated with the specified file for this operation") > 0 Then
                 TalneVio.Global.MsgBoxes.StandardError("The picture you are trying to view has an invalid extension or there is no application associated with this file extension.", "TalneVio")
+            Else
+                TalneVio.Global.ErrorHandling.HandleError(ex, "", False, False)
             End If
         Catch ex As Exception
             TalneVio.Global.ErrorHandling.HandleError(ex, "", False, False)
