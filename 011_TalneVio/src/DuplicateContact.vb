@@ -56,6 +56,7 @@ Public Class DuplicateContact
         LoadContactCollection()
 
         TalneVioApp.MainForm.DisplayDialogForm(Me)
+        Me.Dispose()
     End Sub
 
     ''' <summary>
@@ -444,8 +445,6 @@ Public Class DuplicateContact
         End If
         ' The cursor is reset on every close path, including a close without processing.
         TalneVioApp.MainForm.SetMouseCursorDefault()
-        Me.Close()
-        Me.Dispose()
     End Sub
 #End Region
 
