@@ -40,7 +40,7 @@ Public Class DuplicateContactList
 
         ' With team filtering on, only contacts linked to one of the current user's teams
         ' (MyTeams) are listed.
-        If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             'get teams
             If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 MainSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
@@ -176,7 +176,7 @@ Public Class DuplicateContactList
         Dim StrSQL As String
         ContactsDataTable.Rows.Clear()
 
-        If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             'get teams
             If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 StrSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
