@@ -165,6 +165,7 @@ Public Class EmailDocProcess
         Next
         ' Passing False rebinds from the edited in-memory table without a new query. Processed
         ' rows stay visible under the current filter until the filter or type is changed.
+        InitializeCountsAndCommands()
         SetupGridEx(False)
     End Sub
     Private Sub PrintDocs()
@@ -186,6 +187,7 @@ Public Class EmailDocProcess
                 EmailDocList.Rows(copies).Item(0) = False
             End If
         Next
+        InitializeCountsAndCommands()
         SetupGridEx(False)
     End Sub
     Private Sub SendEmail()
@@ -225,6 +227,7 @@ Public Class EmailDocProcess
                 EmailDocList.Rows(copies).Item(0) = False
             End If
         Next
+        InitializeCountsAndCommands()
         SetupGridEx(False)
     End Sub
     ''' <summary>
@@ -441,6 +444,10 @@ Public Class EmailDocProcess
                     EmailSelected = EmailSelected + 1
             End Select
         Next
+        If cmbType.Text = "All" Then
+            cmdPrint.Enabled = (EmailSelected = 0 And DocumentSelected > 0)
+            cmdSend.Enabled = (DocumentSelected = 0 And EmailSelected > 0)
+        End If
 
     End Sub
 
