@@ -130,6 +130,9 @@ Partial Public Class ExcelImportForm
                           "INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = tblAddressBook.ABookUniqueCode  " & _
                           "WHERE ABRT.TeamUC_FK IN (" & MyTeams & ") " & _
                         " UNION SELECT 1, '' AS Value, '<<Company Contacts>>' AS Display ORDER BY 1,3"
+            Else
+                strFrom = "SELECT 2, UserID AS Value, ABookFileAS AS Display FROM tblUserSecurity INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK = tblAddressBook.ABookUniqueCode" & _
+                           " UNION SELECT 1, '' AS Value, '<<Company Contacts>>' AS Display ORDER BY 1,3"
             End If
         Else
             strFrom = "SELECT 2, UserID AS Value, ABookFileAS AS Display FROM tblUserSecurity INNER JOIN tblAddressBook ON tblUserSecurity.ABookUniqueCode_FK = tblAddressBook.ABookUniqueCode" & _
