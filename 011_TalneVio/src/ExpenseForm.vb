@@ -216,13 +216,14 @@ Public Class ExpenseForm
         ' C, "Current", and the new current column starts empty.
         newcurrent1 = ExpColCurrent
         newcurrent = "Current"
-        ' Only the column layout of this query is kept; every row is rebuilt from the working
-        ' table in the loop below, under the new captions.
+        ' Only the column layout of this query is kept; every undeleted row is rebuilt from the
+        ' working table in the loop below, under the new captions.
         sSQLCmd = "SELECT PropExpenseUC AS Hidden_ExpenseUC, PropExpensePropertyUC_FK AS Hidden_ExpensePropertyUC_FK, PropExpenseName AS Expense, " & _
                     " PropExpenseAmountColA AS" & " [" & newcurrent2 & "], PropExpenseAmountColB AS [" & newcurrent1 & "], PropExpenseAmountCurr AS [" & newcurrent & "], PropExpenseComments AS Comments FROM tblPropertyExpenses WHERE PropExpenseUC = -1"
         newdatatable = SRGF.GridEx.FillGridExWithSql(gexExpenses, sSQLCmd, True, True, True, False, False, True, False, False, False)
         'Fill in newdatatable column values with old data values
         For i = 0 To Expensescoldatatable.Rows.Count - 1
+            If Expensescoldatatable.Rows(i).RowState = DataRowState.Deleted Then Continue For
             newrow = newdatatable.NewRow
             'The uc's still need to be filled in tblPropertyExpense - 1/22/09
             newrow.Item("Hidden_ExpenseUC") = Expensescoldatatable.Rows(i).Item("Hidden_ExpenseUC")                     'Trans uc primary key
@@ -291,19 +292,13 @@ Public Class ExpenseForm
 
         'Calculate Totals when amounts have been entered.
         If e.Column.Key = ExpColCurrent Then
-            ' The total is recomputed here only when the entered value parses to a non-zero
-            ' number.
-            If Val(SRGF.DataFormat.GetOnlyNumbersAndDecimal(SRGF.GridEx.GetSelectedCellValue(gexExpenses, ExpColCurrent, True, True))) Then
-                CalculateCurrentExpenseList()
-            End If
+            ' The total is recomputed whenever a value in the column changes, including when it
+            ' is cleared or set to zero.
+            CalculateCurrentExpenseList()
         ElseIf e.Column.Key = ExpColCurrent1 Then
-            If Val(SRGF.DataFormat.GetOnlyNumbersAndDecimal(SRGF.GridEx.GetSelectedCellValue(gexExpenses, ExpColCurrent1, True, True))) Then
-                CalculateCurrentMinus1ExpenseList()
-            End If
+            CalculateCurrentMinus1ExpenseList()
         ElseIf e.Column.Key = ExpColCurrent2 Then
-            If Val(SRGF.DataFormat.GetOnlyNumbersAndDecimal(SRGF.GridEx.GetSelectedCellValue(gexExpenses, ExpColCurrent2, True, True))) Then
-                CalculateCurrentMinus2ExpenseList()
-            End If
+            CalculateCurrentMinus2ExpenseList()
         End If
         If SRGF.GridEx.GetSelectedRowType(gexExpenses) = CType(0, Janus.Windows.GridEX.RowType) Then
             Call SetExpensesLastBlankLine()
@@ -392,7 +387,7 @@ Public Class ExpenseForm
             selrow = SRGF.GridEx.GetSelectedRow(gexExpenses, False)
             ' Delete only marks the row as deleted until changes are accepted, so the copy passed
             ' back on save still carries the deletion.
-            Expensescoldatatable.Rows(selrow.RowIndex).Delete()   'Delete the row - Only work on data in the datatable
+            Expensescoldatatable.DefaultView(selrow.RowIndex).Row.Delete()   'Delete the row - Only work on data in the datatable
             gexExpenses.Refetch()            'Both these need to be here, otherwise the gex will fire the DeleteRecord (for some forsaken reason!)
             Activate_Save(Nothing, Nothing)
             CalculateTotalExpenses()
