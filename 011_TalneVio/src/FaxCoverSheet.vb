@@ -181,6 +181,7 @@ Public Class FaxCoverSheet
         objDoc.CheckSpelling()
 
         strSpellCheck = objDoc.Content.text
+        If strSpellCheck.EndsWith(vbCr) Then strSpellCheck = strSpellCheck.Substring(0, strSpellCheck.Length - 1)
 
         ' 0 means do not save, so neither close nor quit stops to ask.
         objDoc.Close(savechanges:=0)
@@ -364,10 +365,10 @@ Public Class FaxCoverSheet
         'Setting to >24 prior to carriage return being pressed, since Word counts a newline char as SR counts a carraige return.
         If Not IsHandled Then 'continue processing
             ' When text was selected before the change, the typed key replaced it. That one event
-            ' skips the line check and only clears the flag.
+            ' clears the flag before the line check.
             If Me.textIsSelected = True Then
                 Me.textIsSelected = False
-            Else
+            End If
                 If LineCount > 24 Then
                     ' Setting Text below raises TextChanged again. This flag makes that nested
                     ' call do nothing, so the rollback is not checked or stored a second time.
@@ -383,15 +384,13 @@ Public Class FaxCoverSheet
                     txt = Me.txtNotes.Text 'if not max lines yet the make text = textbox ie progress! :-)
                 End If
                 refreshGlobals()
-            End If
         End If
         'End of code
     End Sub
 
     Private Sub txtNotes_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNotes.GotFocus
         On Error Resume Next
-        ' Selecting everything on focus sets textIsSelected whenever the notes are not empty. The
-        ' first change after that skips the line check.
+        ' Selecting everything on focus sets textIsSelected whenever the notes are not empty.
         Me.txtNotes.SelectionStart = 0
         Me.txtNotes.SelectionLength = Len(Me.txtNotes.Text)
         refreshGlobals()
@@ -412,7 +411,7 @@ Public Class FaxCoverSheet
 
     Private Sub cmbFrom_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFrom.SelectedValueChanged
         If mFirstLoad = False Then
-            If cmbTo.SelectedIndex <> -1 Then
+            If cmbFrom.SelectedIndex <> -1 Then
                 ' mContact is replaced by the sender's record here.
                 mContact = objContact.GetContactInfo(Val(GetComboSelectionValue(cmbFrom)))
                 RefreshUserInfo()
