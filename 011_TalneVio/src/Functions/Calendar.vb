@@ -167,6 +167,8 @@ Public Class Calendar
 
                 If SRToDo.Notes <> "" Then
                     strOut = strOut & "Notes:" & vbCrLf & SRToDo.Notes
+                ElseIf notes <> "" Then
+                    strOut = strOut & "Notes:      " & notes
                 End If
 
                 strError = Emails.SendSystemNotificationEmail(Nothing, strOut, strEmail, "To Do Reminder - " & If(SRToDo.Subject = "", Subject, SRToDo.Subject), "", "", "", "", "", "", True)
@@ -224,7 +226,7 @@ Public Class Calendar
 
         i = 0
         Do Until Found = True Or i = CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments.Count
-            If CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments(i).GetValue("AppointmentsUC") = AppointmentUC Then
+            If CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments(i).GetValue("AppointmentsUC") = AppointmentUC AndAlso (CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments(i).GetValue("ItemType") & "") <> "ToDo" Then
                 CType(TalneVioApp.RootFolder.CalendarFolder.CurrentContentView, ScheduleView).Schedule.Appointments(i).Reminder.Enabled = False
                 Found = True
             End If
@@ -302,6 +304,7 @@ Public Class Calendar
         ' Set before any calendar change and cleared after the save. Any new exit path must clear
         ' it as well.
         TalneVioApp.ab.SavingAppointment = True
+        Try
 
         'First check if this is a new appointment or a change to an existing one
         If AppointmentsUC = 0 Then
@@ -427,6 +430,9 @@ Public Class Calendar
         ' that no longer loads is re-created under a new code, so callers must keep the returned
         ' value.
         Return SRAppt.AppointmentsUC
+        Finally
+            TalneVioApp.ab.SavingAppointment = False
+        End Try
 
     End Function
 
@@ -574,6 +580,8 @@ Public Class Calendar
         Catch ex As Exception
             ErrorHandling.HandleError(ex, "", False, False)
         Finally
+            TalneVioApp.ab.SavingAppointment = False
+            TalneVioApp.ab.SavingToDo = False
             If Not BLToDo Is Nothing Then BLToDo = Nothing
         End Try
 
