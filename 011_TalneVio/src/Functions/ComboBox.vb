@@ -67,7 +67,7 @@ Public Class ComboBox
 
     Shared Function FillMCComboboxWithDataTable(ByRef combo As SRCustomControls.SRMCCComboBox, ByVal dt As DataTable, Optional ByVal columnheaders As Boolean = True, Optional ByVal keepselected As Boolean = True, Optional ByVal addblankrecord As Boolean = False) As Long
 
-        combo.FillMCComboboxWithDataTable(dt, columnheaders, keepselected, addblankrecord)
+        Return combo.FillMCComboboxWithDataTable(dt, columnheaders, keepselected, addblankrecord)
 
     End Function
     Shared Sub SetMCComboSelectionWhere(ByRef cmb As SRCustomControls.SRMCCComboBox, ByVal column As String, ByVal value As String)
