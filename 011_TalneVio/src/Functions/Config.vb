@@ -63,6 +63,9 @@ Public Class Config
 
         'LOAD THE XML DOC
         doc = loadConfigDocument()
+        If doc Is Nothing Then
+            Throw New InvalidOperationException("Config file could not be loaded.")
+        End If
 
         'FIND THE APP SETTINGS SECTION
         Dim NodeAppSettings As System.Xml.XmlNode
@@ -111,12 +114,13 @@ Public Class Config
 
             Return doc
         Catch ex1 As System.IO.DirectoryNotFoundException
-
+            ErrorHandling.HandleError(ex1, "", False, False)
         Catch ex As System.IO.FileNotFoundException
             'Inform the user that we couldnt find the filepath:
             frmChangeDBProperties.OpenForm(frmChangeDBProperties.Mode1.eTechSupport, "We were unable to locate your TalneVio Config file. Please get technical help to locate the SRConfig.xml file and set it up in the correct location.")
 
         Catch ex3 As System.IO.IOException
+            ErrorHandling.HandleError(ex3, "", False, False)
         Catch ex2 As Exception
             'HANDLE OTHER EXCEPTIONS HERE
             ErrorHandling.HandleError(ex2, "", False, False)
@@ -151,6 +155,9 @@ Public Class Config
     Shared Function ReadSRConfigSetting(ByVal key As String) As String
 
         Dim doc As System.Xml.XmlDocument = loadConfigDocument()
+        If doc Is Nothing Then
+            Return "NOTFOUND"
+        End If
 
         'FIND THE APP SETTINGS SECTION
         Dim NodeAppSettings As System.Xml.XmlNode = doc.SelectSingleNode("//appSettings")
@@ -162,6 +169,9 @@ Public Class Config
         Dim elem As System.Xml.XmlElement
 
         elem = NodeAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key))
+        If elem Is Nothing Then
+            Return "NOTFOUND"
+        End If
         Return elem.GetAttribute("value")
 
     End Function
