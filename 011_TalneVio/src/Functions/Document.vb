@@ -129,16 +129,19 @@ Public Class Document
                 NewWordDocument = SaveWordDocument(oWord, TableUC, RecordUC, isTemplate)
             End If
             ' The application is made visible only when a file was created, so a cancelled
-            ' creation leaves it hidden.
+            ' creation closes it instead.
             If NewWordDocument <> "" Then
                 oWord.Visible = True
+            Else
+                oWord.Quit(False)
             End If
 
-            ' Any exception is swallowed, and callers then get Nothing, which compares equal to ""
+            ' Any exception is reported, and callers then get Nothing, which compares equal to ""
             ' in VB.
             oWord = Nothing
 
         Catch oExcept As Exception
+            ErrorHandling.HandleError(oExcept, "", False, False)
         End Try
     End Function
 
@@ -273,12 +276,14 @@ CancelSave:
                         " is opened.  Close the file before saving or choose a different name.", "File Is Open")
 
                 ' NOW SAVE THE DOCUMENT TO THE DATABASE
-                ElseIf SaveDocumentToDatabase(tableuc_l, lRec, strFilePath, docdescription, True) = True Then
+                Else
                     oExcel_loc.Workbooks.Add()
                     oExcel_loc.ActiveWorkbook.SaveAs(filename:=strFilePath)
-                    path = strFilePath
-                    If Not (TalneVioApp.MainForm.CurrentFolder Is Nothing) Then
-                        TalneVioApp.MainForm.CurrentFolder.Load()
+                    If SaveDocumentToDatabase(tableuc_l, lRec, strFilePath, docdescription, True) = True Then
+                        path = strFilePath
+                        If Not (TalneVioApp.MainForm.CurrentFolder Is Nothing) Then
+                            TalneVioApp.MainForm.CurrentFolder.Load()
+                        End If
                     End If
                 End If
             Else
@@ -310,10 +315,13 @@ cancelexcelsave:
             End If
             If NewExcel <> "" Then
                 oExcel.Visible = True
+            Else
+                oExcel.Quit()
             End If
 
             oExcel = Nothing
         Catch oExcept As Exception
+            ErrorHandling.HandleError(oExcept, "", False, False)
         End Try
     End Function
 
@@ -389,6 +397,7 @@ cancelexcelsave:
             ' ImportedDocs is created here even when a template is being saved.
             CreateFolder(PublicVariables.locations.Documents & "\" & "ImportedDocs")
             If isTemplate = True Then
+                CreateFolder(PublicVariables.locations.DocTemplates)
                 filepath = PublicVariables.locations.DocTemplates & "\" & description & ".xls"
                 oExcel_loc.ActiveWorkbook.SaveAs(filename:=filepath)
                 SaveExcel = description & ".xls"
@@ -492,10 +501,12 @@ cancelexcelsave:
         Dim i As Integer
         i = InStrRev(path, "\")
         If i > 0 Then
-            ' Assumes a dot plus three extension characters. Example: "C:\Docs\report.doc" has
-            ' length 18 and i = 8, so it takes 18 - 12 = 6 characters, "report". Returns Nothing
-            ' when the path has no backslash.
-            GetFileNameWithoutExtensionFromFullPath = Mid(path, i + 1, Len(path) - (i + 4))
+            ' Cuts at the last dot after the last backslash. Example: "C:\Docs\report.doc" has
+            ' i = 8 and the dot at 15, so it takes 15 - 8 - 1 = 6 characters, "report". Returns
+            ' Nothing when the path has no backslash.
+            Dim j As Integer = InStrRev(path, ".")
+            If j <= i Then j = Len(path) + 1
+            GetFileNameWithoutExtensionFromFullPath = Mid(path, i + 1, j - i - 1)
         End If
     End Function
 
@@ -621,11 +632,11 @@ cancelexcelsave:
                     ' leaves path empty, so nothing is generated.
                     Select Case ext
                         Case "dot", "doc"
-                            ' CLng(RecordUCs) requires RecordUCs to hold a single record number on
-                            ' this path.
-                            path = Document.SaveAsByUserWordDoc(Nothing, TableUC, CLng(RecordUCs), False, doctemplatedescr)
+                            ' Only the first record number is passed; with savetodb False it is
+                            ' not stored.
+                            path = Document.SaveAsByUserWordDoc(Nothing, TableUC, CLng(arrRecords(0)), False, doctemplatedescr)
                         Case "xlt", "xls"
-                            path = Document.SaveAsByUserExcel(Nothing, TableUC, CLng(RecordUCs), False, doctemplatedescr)
+                            path = Document.SaveAsByUserExcel(Nothing, TableUC, CLng(arrRecords(0)), False, doctemplatedescr)
                     End Select
 
                     If path <> "" Then
