@@ -206,9 +206,9 @@ Public Class Emails
                 ' user's EMail1.
                 mReply = mSend.SendEmail(message, addresses, subject, "notification@vendor.example", UserContactInfo.FirstName & " " & UserContactInfo.LastName, mAttachments, CC, BCC, UserContactInfo.EMail1, "mail.vendor.example", 25, "notification@vendor.example", "SMTP_PASSWORD_PLACEHOLDER", False, trydnslookupiffail)
             Case ZallaLix.clsAdmin.clsEmailSettings.eExternalEmailOptions.eOutlook
-                ' This route gets the caller's attachments argument unchanged. mAttachments and
-                ' reportpath are not passed, and SendOutlookEmail sends without showing the draft.
-                mReply = SendOutlookEmail(message, addresses, subject, attachments, CC, BCC)
+                ' This route gets the resolved file paths in mAttachments, and SendOutlookEmail
+                ' sends without showing the draft.
+                mReply = SendOutlookEmail(message, addresses, subject, mAttachments, CC, BCC)
         End Select
 
         mSend = Nothing
@@ -229,7 +229,7 @@ Public Class Emails
     ''' <summary>
     ''' Opens an Outlook draft for the user to finish. UC and tabletype go into the shared fields so
     ''' olMail_Send can file the sent email against that record. ToEmailContactUCs and mNewfilename
-    ''' keep whatever the previous call set.
+    ''' are cleared, so no earlier draft's recipients or file name are reused.
     ''' </summary>
     Public Shared Function OpenOutlookEmailWithAttachment(ByVal UC As Integer, ByVal tabletype As eTables, Optional ByVal attachmentPath As String = "", Optional ByVal attachmentDescription As String = "", _
                                                           Optional ByVal emailAddress As String = "") As Boolean
@@ -237,6 +237,8 @@ Public Class Emails
 
             RecordUC = UC
             TableUC = tabletype
+            ToEmailContactUCs = ""
+            mNewfilename = ""
 
             Dim mAttachment As Microsoft.Office.Interop.Outlook.Attachment
             Dim mAttachments As Microsoft.Office.Interop.Outlook.Attachments
@@ -607,9 +609,9 @@ Public Class Emails
                                 Else
                                     mDocType = .Item("DocumentDescription") & ""
                                 End If
-                                ' Only linked documents use DocumentPath as stored. Every other
-                                ' row is read from under the Documents folder.
-                                If .Item("DocumentIsLinkToComputer") = True Then
+                                ' Linked or user-placed documents use DocumentPath as stored. Every
+                                ' other row is read from under the Documents folder.
+                                If .Item("DocumentIsLinkToComputer") = True Or .Item("DocumentLocationChosenByUser") = True Then
                                     mFileOut = .Item("DocumentPath")
                                 Else
                                     mFileOut = FenriLio.PublicVariables.locations.Documents & "\" & .Item("DocumentPath")
@@ -704,9 +706,9 @@ Public Class Emails
             ' Establish an instance of Outlook and create a new email message
             Dim olApp As Microsoft.Office.Interop.Outlook.Application
             olApp = CType(SRBusinessLogic.Global.Functions.Misc.CreateTheObject("Outlook.Application", "localhost"), Microsoft.Office.Interop.Outlook.Application)
-            ' This item is also hooked to olMail_Send, which uses whatever record, recipients and
-            ' file name the last Open... call left in the shared fields.
-            olMail = olApp.CreateItem(Microsoft.Office.Interop.Outlook.OlItemType.olMailItem)
+            ' This item is kept local, so it is not hooked to olMail_Send and the shared draft
+            ' state left by the last Open... call is not touched.
+            Dim olMail As Microsoft.Office.Interop.Outlook.MailItem = olApp.CreateItem(Microsoft.Office.Interop.Outlook.OlItemType.olMailItem)
             If addresses <> "" Then
                 olMail.To = addresses
             End If
@@ -732,7 +734,7 @@ Public Class Emails
 
                     If Dir(arrAttachments(intCounter)) <> "" And arrAttachments(intCounter) <> "" Then
                         Try
-                            mAttachment = mAttachments.Add(arrAttachments(intCounter), , arrAttachments(intCounter))
+                            mAttachment = mAttachments.Add(arrAttachments(intCounter), , , arrAttachments(intCounter))
                         Catch ex As Exception
                             'let user know if attachment was not found on computer
                             strError = "The system was unable to locate and attach one or more of your documents."
