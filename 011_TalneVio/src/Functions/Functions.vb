@@ -108,7 +108,7 @@ Public Class DataFormat
     ' function only used when putting data into database
     Public Shared Function SqlFormatNumberValue(ByVal str As String, Optional ByVal allowzero As Boolean = False) As String
         If IsNumeric(str) Then
-            Return (IIf(str = "" Or (str = "0" And Not allowzero), "NULL", str))
+            Return (IIf(str = "" Or (str = "0" And Not allowzero), "NULL", CDbl(str).ToString("R", System.Globalization.CultureInfo.InvariantCulture)))
         Else
             Return ("NULL")
         End If
@@ -214,7 +214,7 @@ Public Class Data
     Public Shared Function GetDataFromSql(ByVal sql As String) As String
         Dim dt As DataTable = GetDataTable(sql)
         If dt.Rows.Count > 0 Then
-            Return dt.Rows(0).Item(0)
+            Return dt.Rows(0).Item(0) & ""
         End If
     End Function
 
@@ -284,13 +284,13 @@ Public Class Data
                 For i = 0 To dt.Rows.Count - 1
                     If onlychecked Then
                         If dt.Rows(i).Item(checkedcolumnname) Then
-                            If InStr(delimiter & str & delimiter, delimiter & Trim(dt.Rows(i).Item(columnName)) & delimiter) = 0 Then
-                                str = str & IIf(str = "", "", delimiter) & Trim(dt.Rows(i).Item(columnName))
+                            If InStr(delimiter & str & delimiter, delimiter & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString) & delimiter) = 0 Then
+                                str = str & IIf(str = "", "", delimiter) & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString)
                             End If
                         End If
                     Else
-                        If InStr(delimiter & str & delimiter, delimiter & Trim(dt.Rows(i).Item(columnName)) & delimiter) = 0 Then
-                            str = str & IIf(str = "", "", delimiter) & Trim(dt.Rows(i).Item(columnName))
+                        If InStr(delimiter & str & delimiter, delimiter & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString) & delimiter) = 0 Then
+                            str = str & IIf(str = "", "", delimiter) & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString)
                         End If
                     End If
                 Next
@@ -298,7 +298,7 @@ Public Class Data
                 For i = 0 To dt.Rows.Count - 1
                     If onlychecked Then
                         If dt.Rows(i).Item(checkedcolumnname) Then
-                            str = str & IIf(str = "", "", delimiter) & Trim(dt.Rows(i).Item(columnName))
+                            str = str & IIf(str = "", "", delimiter) & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString)
                         End If
                     Else
                         If EachItemIsString Then
@@ -313,6 +313,11 @@ Public Class Data
         End If
 
         Return str
+    End Function
+
+    Private Shared Function FormatListItem(ByVal value As Object, ByVal EachItemIsString As Boolean) As String
+        If EachItemIsString Then Return "'" & Replace(value & "", "'", "''") & "'"
+        Return Trim(value)
     End Function
 
     Public Shared Function GetDataTableFromCommaSeparatedString(ByVal str As String, Optional ByVal delimiter As String = ",", Optional ByVal valuecolumnname As String = "Value", Optional ByVal displaycolumnname As String = "Display") As DataTable
