@@ -269,7 +269,7 @@ Public Class GridEx
         If gex.RowCount <> 0 Then
             Dim ctr As Integer
             For ctr = 0 To gex.RowCount - 1
-                If gex.GetRow(ctr).Cells(columnname).Value = False Then AreAllCheckedInGridex = False : Exit Function
+                If IsDBNull(gex.GetRow(ctr).Cells(columnname).Value) OrElse gex.GetRow(ctr).Cells(columnname).Value = False Then AreAllCheckedInGridex = False : Exit Function
             Next
         End If
         AreAllCheckedInGridex = True
@@ -280,7 +280,7 @@ Public Class GridEx
         Dim ctr As Integer
         If gex.RowCount <> 0 Then
             For ctr = 0 To gex.RowCount - 1
-                If gex.GetRow(ctr).Cells(CheckedColumnName).Value = True Then
+                If Not IsDBNull(gex.GetRow(ctr).Cells(CheckedColumnName).Value) AndAlso gex.GetRow(ctr).Cells(CheckedColumnName).Value = True Then
                     ' Values of checked rows are joined with commas, in row order and untrimmed.
                     values = IIf(values = "", gex.GetRow(ctr).Cells(ColumnNameToGet).Value, values & "," & gex.GetRow(ctr).Cells(ColumnNameToGet).Value)
                 End If
@@ -295,7 +295,7 @@ Public Class GridEx
         Dim numberChecked As Integer
         If gex.RowCount <> 0 Then
             For ctr = 0 To gex.RowCount - 1
-                If gex.GetRow(ctr).Cells(CheckedColumnName).Value = True Then numberChecked += 1
+                If Not IsDBNull(gex.GetRow(ctr).Cells(CheckedColumnName).Value) AndAlso gex.GetRow(ctr).Cells(CheckedColumnName).Value = True Then numberChecked += 1
                 ' Stops as soon as the count passes the limit. With a limit of 2, the third
                 ' checked row returns True at once and the remaining rows are not read.
                 If numberChecked > maxNumberOfChecked Then Return True
