@@ -140,6 +140,7 @@ Namespace [Global].Functions
                                 'Check to see if there is already a reference to the TalneVioID
                                 'There are certain occassions when a user property will not show up on the find
                                 Try
+                                    GUID = Nothing
                                     Try
                                         GUID = olAppointment.UserProperties.Find("TalneVioID")
                                     Catch
