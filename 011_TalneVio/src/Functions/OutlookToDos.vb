@@ -164,6 +164,7 @@ Namespace [Global].Functions
 
                                                     Try
                                                         olTask.Delete()
+                                                        cnt = cnt - 1
                                                     Catch
                                                     End Try
                                                 End If
@@ -201,16 +202,18 @@ Namespace [Global].Functions
                                 ' A to-do that is already saved in Outlook but was not flagged as
                                 ' synched during this run is deleted locally, along with its
                                 ' calendar appointment. The flag is set by UpdateToDoSyncFlag for
-                                ' every task the import pass matched or added, so this branch
-                                ' depends on the import pass having run first in the same call.
+                                ' every task the import pass matched or added, so this deletion
+                                ' runs only when the import pass ran first in the same call.
                                 If O_SRBLToDos.IsToDoSynched(ToDoUC, PublicVariables.CurrentUserID) = False Then
                                     If O_SRBLToDos.IsToDoSavedInOutlook(ToDoUC, PublicVariables.CurrentUserID) = True Then
                                         ' The app creates a calendar appointment only for to-dos
                                         ' with a reminder. Only those have one to remove.
-                                        If .Item("ReminderPopUp") = True Then
-                                            FindAndDeleteJanusAppointment(ToDoUC)
+                                        If import = True Then
+                                            If .Item("ReminderPopUp") = True Then
+                                                FindAndDeleteJanusAppointment(ToDoUC)
+                                            End If
+                                            O_SRBLToDos.DeleteToDo(ToDoUC, PublicVariables.CurrentUserID)
                                         End If
-                                        O_SRBLToDos.DeleteToDo(ToDoUC, PublicVariables.CurrentUserID)
                                     Else
                                         ' To-dos marked deleted are never exported as new Outlook
                                         ' tasks.
@@ -223,7 +226,7 @@ Namespace [Global].Functions
 
                             End With
 
-                            RaiseEvent ProcessedItem(cnt + 1, TotalCount, "Synching TalneVio To Do " & cnt & " of " & TotalCount & "...")
+                            RaiseEvent ProcessedItem(cnt + 1, TotalCount, "Synching TalneVio To Do " & cnt + 1 & " of " & TotalCount & "...")
 
                         Next
 
@@ -255,7 +258,7 @@ Namespace [Global].Functions
                 Dim CheckExistence As Boolean
                 Dim cnt As Integer
                 Dim olItems As Outlook.Items
-                Dim oTask As Outlook.TaskItem
+                Dim oTask As Object
                 Dim olProperty As Outlook.UserProperty
                 Dim o_SRBLToDos As SRBusinessLogic.SRBLToDos
                 Dim SearchID As Integer
@@ -460,7 +463,7 @@ Namespace [Global].Functions
                 myOLTasks.Items.IncludeRecurrences = True
 
             Catch ex As Exception
-                GeneralErrorHandler(ex)
+                Throw
             End Try
 
         End Sub
