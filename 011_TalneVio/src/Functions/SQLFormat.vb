@@ -161,7 +161,7 @@ Public Class SQLFormat
                                 expression = expression & IIf(expression = "", "", ",") & parms(x)
                             End If
                         Next
-                        expression = "'" & Replace(expression, ",", "','") & "'"
+                        If expression <> "" Then expression = "'" & Replace(expression, ",", "','") & "'"
 
                     Case eDataType.eNumber
 
@@ -189,9 +189,15 @@ Public Class SQLFormat
             If datatype = eDataType.eDate Then
                 If IsDate(expression) Then
                     expression = fieldname & "='" & expression & "'"
+                Else
+                    expression = ""
                 End If
             ElseIf datatype = eDataType.eNumber Then
-                expression = fieldname & "=" & Val(expression)
+                If IsNumeric(expression) Or Val(expression) <> 0 Then
+                    expression = fieldname & "=" & Val(expression)
+                Else
+                    expression = ""
+                End If
             ElseIf datatype = eDataType.eText Then
                 ' The match type sets where the % wildcard goes. Front means the value starts the
                 ' field, as in 'abc%'.
@@ -210,6 +216,8 @@ Public Class SQLFormat
                 Else
                     expression = fieldname & " LIKE " & expression
                 End If
+            Else
+                expression = ""
             End If
         End If
 
