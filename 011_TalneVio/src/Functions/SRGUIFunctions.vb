@@ -24,7 +24,8 @@ Namespace [Global].Functions
                 prc.StartInfo.Arguments = IIf(addhttp, "http://", "") & webaddress
                 prc.Start()
             Catch
-                System.Diagnostics.Process.Start(IIf(addhttp, "http://", "") & "www." & webaddress)
+                If Not webaddress.ToLower.StartsWith("www.") AndAlso Not webaddress.Contains("://") Then webaddress = "www." & webaddress
+                System.Diagnostics.Process.Start(IIf(addhttp, "http://", "") & webaddress)
             End Try
         End Sub
 
