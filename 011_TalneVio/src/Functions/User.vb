@@ -167,9 +167,12 @@ Public Class User
              " WHERE dbo.tblUserSecurity.UserID = " & SRBusinessLogic.GlobalFunctions.SqlFormatCharValue(UserID)
             dt = GetDataTable(sQuery, False)
             If dt.Rows.Count > 0 Then
-                ' Falls back from Email1 to Email2 to Email3. If all three are empty the result is
+                ' Returns the requested address when it is filled in, else falls back from Email1
+                ' to Email2 to Email3. If all three are empty the result is
                 ' Nothing, while an unknown user gives "".
-                If ((dt.Rows(0).Item("Email1") & "") <> "") Then
+                If dt.Columns.Contains(WhichEmail) AndAlso (dt.Rows(0).Item(WhichEmail) & "") <> "" Then
+                    Return dt.Rows(0).Item(WhichEmail)
+                ElseIf ((dt.Rows(0).Item("Email1") & "") <> "") Then
                     Return dt.Rows(0).Item("Email1")
                 ElseIf (dt.Rows(0).Item("Email2") & "") <> "" Then
                     Return dt.Rows(0).Item("Email2")
