@@ -118,7 +118,7 @@ Partial Public Class ISAdminForm
         Else
             teamuc = -1
         End If
-        If teamuc > 0 Then cmdEnter.Enabled = True
+        cmdEnter.Enabled = (teamuc > 0)
 
 
     End Sub
