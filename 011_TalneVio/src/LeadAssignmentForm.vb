@@ -108,7 +108,7 @@ Public Class LeadAssignmentForm
         Dim myRemoveDT As DataTable
         Dim myChooseForm As frmChoose
 
-        If AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If AdminSettings.TeamSettings.EnableTeams = "True" AndAlso AdminSettings.TeamSettings.FilterByTeams = "True" Then
             If AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 myNewSQL = "select distinct isnull(abooklocationstate, '') as state from tblAddressBook AB LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") ORDER BY State"
             End If
@@ -133,7 +133,7 @@ Public Class LeadAssignmentForm
         Dim myRemoveDT As DataTable
         Dim myChooseForm As frmChoose
 
-        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 myNewSQL = "select distinct isnull(abooklocationcity, '') as city from tblAddressBook AB INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
             End If
@@ -378,7 +378,7 @@ Public Class LeadAssignmentForm
         Dim mySQL As String
 
         'determine the sql to use to retrieve the leads to assign
-        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 ' DISTINCT is needed because the team join returns one row per related team for
                 ' each lead.
@@ -398,7 +398,7 @@ Public Class LeadAssignmentForm
         Dim intBatchUC As Integer
         Dim myAddedWhere As String
 
-        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
                 myAddedWhere = "LeadIsDeleted = 0 AND ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
             End If
@@ -561,7 +561,7 @@ Public Class LeadAssignmentForm
                     Return False
 
                 End If
-            ElseIf CDbl(txtUserLimit.Text) <= 0 Then
+            ElseIf Not IsNumeric(txtUserLimit.Text) OrElse CDbl(txtUserLimit.Text) <= 0 Then
                 StandardError("Limit amount must be greater than zero", "TalneVio")
                 Return False
             ElseIf gexUsers.RowCount <= 0 And Not (optAssign.Checked And chkNoUser.Checked) Then
