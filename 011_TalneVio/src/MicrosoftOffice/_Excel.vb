@@ -14,7 +14,7 @@ Public Class _Excel
     ''' </summary>
     Public Shared Function ExportSqlToExcel(sql As String, Optional filename As String = "", Optional showoncreation As Boolean = True) As Boolean
         Dim dt As DataTable = Functions.Data.GetDataTable(sql, False)
-        ExportDataTableToExcel(dt, filename, showoncreation)
+        Return ExportDataTableToExcel(dt, filename, showoncreation)
     End Function
 
     Public Shared Function ExportGridExToExcel(gx As Janus.Windows.GridEX.GridEX, Optional FileName As String = "", Optional ShowOnCreation As Boolean = True, Optional title As String = "", Optional totalsString As String = "", Optional PutInEmptyStringForEmptyColumnName As Boolean = False) As Boolean
@@ -99,7 +99,9 @@ Public Class _Excel
             MyExcel.Worksheets("Sheet1").Columns(txt & ":" & txt).AutoFit()
         Next
 
-        ' Quit is never called, so with showoncreation False Excel keeps running without a window.
+        ' Excel is not quit: CreateTheObject hands this one instance to every export, and a
+        ' workbook not shown stays open in it.
+        If filename <> "" Then MyExcel.ActiveWorkbook.SaveAs(filename)
         If showoncreation Then MyExcel.Visible = True
         MyExcel = Nothing
         Return True
@@ -159,6 +161,7 @@ Public Class _Excel
             MyExcel.Worksheets("Sheet1").Columns(txt & ":" & txt).AutoFit()
         Next
 
+        If filename <> "" Then MyExcel.ActiveWorkbook.SaveAs(filename)
         If showoncreation Then MyExcel.Visible = True
         MyExcel = Nothing
         Return True
