@@ -129,7 +129,7 @@ Partial Public Class MonthlyPaymentCalcControl
         ' Amortization is entered in years, so 30 becomes 360 monthly payments. The mortgage field
         ' is used whichever option is selected.
         MonthlyPandI = FC.CalculateMonthlyPandI(txtInterestRate.Value, txtAmortization.Value * 12, txtMaxMortgage.Value)
-        If InStr(MonthlyPandI, "NaN") = -1 Or InStr(MonthlyPandI, "-1") = -1 Or MonthlyPandI = "" Then
+        If InStr(MonthlyPandI, "NaN") > 0 Or InStr(MonthlyPandI, "-1") > 0 Or MonthlyPandI = "" Then
             MonthlyPandI = 0
         End If
         ' Adds a twelfth of the yearly taxes and insurance to principal and interest. For example,
