@@ -271,7 +271,7 @@ Public Class NOICalculatorView
 
     End Sub
 
-    Private Sub ActivatePropertyFinancialSave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtManagementExpensePercent.ValueChanged, txtVacancyPercent.ValueChanged, txtVacancyDollars.ValueChanged, txtReplacementReserve.ValueChanged, txtManagementExpenseDollars.ValueChanged, txtManagementExpenseDollars.ValueChanged, txtOtherExpenses.ValueChanged, txtOtherIncome.ValueChanged, txtRentalIncome.ValueChanged
+    Private Sub ActivatePropertyFinancialSave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtManagementExpensePercent.ValueChanged, txtVacancyPercent.ValueChanged, txtVacancyDollars.ValueChanged, txtReplacementReserve.ValueChanged, txtManagementExpenseDollars.ValueChanged, txtEffectiveGrossIncome.ValueChanged, txtTotalReserveAndExpenses.ValueChanged, txtOtherExpenses.ValueChanged, txtOtherIncome.ValueChanged, txtRentalIncome.ValueChanged
         chkPropertyFinancialMarkToSave.Checked = True
     End Sub
 
