@@ -81,6 +81,13 @@ Public Class OutlookAppointmentsForm
     End Sub
 
     Private Sub OutlookAppointmentsForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If processing Then
+            If OpenMode = eMode.eExporting Or OpenMode = eMode.eImporting Or OpenMode = eMode.eSynching Then
+                objOutlook.CancelProcessing()
+            Else
+                objOutlookToDos.CancelProcessing()
+            End If
+        End If
         Me.Dispose()
 
         ' Clearing these WithEvents fields detaches their handlers, so later events no longer
@@ -167,6 +174,12 @@ Public Class OutlookAppointmentsForm
                 Case eMode.eImporting
                     Me.lblStatus.Text = "Import Complete"
                 Case eMode.eSynching
+                    Me.lblStatus.Text = "Synchronization Complete"
+                Case eMode.eExportTodo
+                    Me.lblStatus.Text = "Export Complete"
+                Case eMode.eImportTodo
+                    Me.lblStatus.Text = "Import Complete"
+                Case eMode.eSyncTodo
                     Me.lblStatus.Text = "Synchronization Complete"
             End Select
             Application.DoEvents()
