@@ -322,6 +322,7 @@ Public Class OutlookCategoriesForm
             Dim selectedRow As Janus.Windows.GridEX.GridEXRow = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(Me.gxMappedCategories, False)
             selectedRow.DataRow.delete()
             Me.gxMappedCategories.UpdateData()
+            Me.Activate_Save = True
 
             ' One category can appear in several maps. Its mapped flag is cleared only when no
             ' remaining map uses it.
