@@ -300,6 +300,8 @@ Partial Public Class OutlookContactsForm
 
         Try
 
+            mode = eMode.eImporting
+
             ' Passes Nothing in place of a table. The selected import passes only the checked
             ' rows.
             If objOutlook.ImportFromOutlook(FenriLio.PublicVariables.CurrentUserID, Nothing) Then
