@@ -237,7 +237,7 @@ Public Class PageSetup
 
     Private Sub btnPaper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPaper.Click
         pageSetupDialog1.Document = schedulePrintDocument
-        TalneVioApp.MainForm.DisplayDialogForm(Me)
+        pageSetupDialog1.ShowDialog()
     End Sub
 
     Private Sub UiCommandManager1_CommandClick(ByVal sender As System.Object, ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) Handles UiCommandManager1.CommandClick
