@@ -506,6 +506,7 @@ Public Class ProcessingScheduleForm
                         TalneVio.Global.MsgBoxes.DuplicateInfo("An Processing Schedule entry for '" & tempstring & "' already exists in the List!  Please correct!")
                         e.Value = e.InitialValue
                         e.Cancel = True
+                        Exit Sub
                     End If
                     TalneVio.Global.Functions.GridEx.SetSelectedCellValue(Me.gexProcSchedule, "Hidden_DealProcScheduleEMailDocUC_FK", "", True, True)
                     TalneVio.Global.Functions.GridEx.SetSelectedCellValue(Me.gexProcSchedule, "Hidden_DealProcScheduleEMailDocName", "")
@@ -652,7 +653,7 @@ Public Class ProcessingScheduleForm
         Dim myRow As GridEXRow = TalneVio.Global.Functions.GridEx.GetSelectedRow(Me.gexProcSchedule, False)
         Dim rownum As Integer
         If Not myRow Is Nothing Then
-            rownum = myRow.RowIndex
+            rownum = CType(Me.gexProcSchedule.DataSource, DataTable).Rows.IndexOf(CType(myRow.DataRow, DataRowView).Row)
             RemoveActionPlanRow(Me.gexProcSchedule.DataSource, rownum)
             Me.gexProcSchedule.Refetch()
             If Me.gexProcSchedule.RecordCount = 0 Then
