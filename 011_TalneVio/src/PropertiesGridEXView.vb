@@ -38,8 +38,9 @@ Public Class PropertiesGridEXView
                     'See if the user has the right GUC to edit the selected property
                     Dim BLProperties As New SRBusinessLogic.SRBLProperty
 
-                    ' Only the first selected row decides edit rights for the whole selection. At
-                    ' least one row must be selected when this is read above software level 1.
+                    ' Only the first selected row decides edit rights for the whole selection. With
+                    ' no row selected there are no edit rights above software level 1.
+                    If GridEX.SelectedItems.Count = 0 Then Return False
                     If BLProperties.CanUserEditProperty(FenriLio.PublicVariables.FullSAAGucsList, CInt(GridEX.SelectedItems.Item(0).GetRow.Cells("PropertyUC").Text)) = True Then
                         Return True
                     Else
@@ -138,11 +139,12 @@ Public Class PropertiesGridEXView
             Dim bUnitNum As Boolean = ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.PropertyUnitsVisibleOnMainScreen
             Dim BLB As New SRBusinessLogic.SRBLProperty
 
-            TalneVioApp.MainForm.CurrentFolder.DataProvider = New TalneVioDataSet
             ' ReloadingGridEx stops a nested call from starting a second reload while this one
             ' runs. It is cleared at the end of this block.
             If TalneVioApp.ab.ReloadingGridEx = False Then
                 TalneVioApp.ab.ReloadingGridEx = True
+                Try
+                TalneVioApp.MainForm.CurrentFolder.DataProvider = New TalneVioDataSet
                 ' A PropertiesAllMy value of 0 loads the all-properties ID list. Any other value
                 ' loads the "my" list and passes True.
                 If TalneVioApp.AppSettings.PropertiesAllMy = 0 Then
@@ -157,7 +159,9 @@ Public Class PropertiesGridEXView
                 TalneVioApp.MainForm.CurrentFolder.ContentViewControl.RefreshGrid()
                 TalneVioApp.MainForm.OnCurrentItemChanged()
                 TalneVioApp.MainForm.BindReadingPane()
-                TalneVioApp.ab.ReloadingGridEx = False
+                Finally
+                    TalneVioApp.ab.ReloadingGridEx = False
+                End Try
             End If
 
         End If
