@@ -84,10 +84,10 @@ Public Class PropertyDataControl
     End Sub
 
     ''' <summary>
-    ''' Location, neighborhood, borough and county are read here but do not raise this handler, so
-    ''' they show up only when a listed field changes or OnRefreshLists runs.
+    ''' Every field read here raises this handler, so the summaries follow any change to them and
+    ''' are also rebuilt when OnRefreshLists runs.
     ''' </summary>
-    Private Sub LoadBasicPropInfoDisplay(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLot.TextChanged, txtBlock.TextChanged, txtBuildingSize.TextChanged, txtLotSize.TextChanged, txtNumSqFt.TextChanged, txtRoomLayout.TextChanged, txtNumBuildings.TextChanged, txtNumFloors.TextChanged, txtNumBeds.TextChanged, txtNumBaths.TextChanged, txtNumRooms.TextChanged, txtNumUnits.TextChanged
+    Private Sub LoadBasicPropInfoDisplay(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLot.TextChanged, txtBlock.TextChanged, txtBuildingSize.TextChanged, txtLotSize.TextChanged, txtNumSqFt.TextChanged, txtRoomLayout.TextChanged, txtNumBuildings.TextChanged, txtNumFloors.TextChanged, txtNumBeds.TextChanged, txtNumBaths.TextChanged, txtNumRooms.TextChanged, txtNumUnits.TextChanged, txtLocation.TextChanged, txtNeighborhood.TextChanged, txtBorough.TextChanged, txtCounty.TextChanged
 
         ' This starts as Nothing, which VB treats as equal to "", so the first part added gets no
         ' leading separator.
