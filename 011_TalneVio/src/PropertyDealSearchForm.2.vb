@@ -152,7 +152,12 @@ Partial Public Class PropertyDealSearchForm
         txtTotalUnitsFrom.Text = ""
         txtTotalUnitsTo.Text = ""
 
-        tabDealCriteria.SelectedIndex = 0
+        For i As Integer = 0 To tabDealCriteria.TabPages.Count - 1
+            If tabDealCriteria.TabPages.Item(i).TabVisible Then
+                tabDealCriteria.SelectedIndex = i
+                Exit For
+            End If
+        Next
         txtFinancingLoanAmountFrom.Text = ""
         txtFinancingLoanAmountTo.Text = ""
         cmbFinancingLoanType.SelectedIndex = -1
