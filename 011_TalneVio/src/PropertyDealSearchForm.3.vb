@@ -138,11 +138,15 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         End If
 
         ' Property date entered from, Property date entered to
+        strTempWhere1 = ""
         If IsDate(txtPropertyDateEnteredFrom.Text) = True Then
-            strPropertyWhere = AddToWhere(strPropertyWhere, "P.PropertyDateTimeEntered>='" & txtPropertyDateEnteredFrom.Text & "'", ciConjuctionOperator)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyDateTimeEntered>='" & txtPropertyDateEnteredFrom.Text & "'", eConjuctionOperator.AndOP)
         End If
         If IsDate(txtPropertyDateEnteredTo.Text) = True Then
-            strPropertyWhere = AddToWhere(strPropertyWhere, "P.PropertyDateTimeEntered<='" & txtPropertyDateEnteredTo.Text & "'", ciConjuctionOperator)
+            strTempWhere1 = AddToWhere(strTempWhere1, "P.PropertyDateTimeEntered<='" & txtPropertyDateEnteredTo.Text & "'", eConjuctionOperator.AndOP)
+        End If
+        If strTempWhere1 <> "" Then
+            strPropertyWhere = AddToWhere(strPropertyWhere, strTempWhere1, ciConjuctionOperator)
         End If
 
         ' Add the Main Contact info if we are searching for contacts
@@ -194,18 +198,26 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 dealwhereclause = dealwhereclause & IIf(dealwhereclause = "", "", " ") & "LEFT JOIN tblPropertyClassification PC ON P.PropertyClassificationUC_FK=PC.PropertyClassificationUC LEFT JOIN tblStatus S ON DB.DealBrokerageStatusUC_FK=S.StatusUC"
 
                 ' Add the where clauses in relation to criteria in this window
+                strTempWhere1 = ""
                 If CDbl(Val(txtBrokerageAskingPriceFrom.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DB.DealBrokerageAskingPrice>=" & txtBrokerageAskingPriceFrom.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DB.DealBrokerageAskingPrice>=" & txtBrokerageAskingPriceFrom.Value, eConjuctionOperator.AndOP)
                 End If
                 If CDbl(Val(txtBrokerageAskingPriceTo.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DB.DealBrokerageAskingPrice<=" & txtBrokerageAskingPriceTo.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DB.DealBrokerageAskingPrice<=" & txtBrokerageAskingPriceTo.Value, eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
+                strTempWhere1 = ""
                 If IsDate(txtDealDateEnteredFrom.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DB.DealBrokerageDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DB.DealBrokerageDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", eConjuctionOperator.AndOP)
                 End If
                 If IsDate(txtDealDateEnteredTo.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DB.DealBrokerageDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DB.DealBrokerageDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
                 strReturnMessage = "Brokerage Deal(s) Found"
@@ -218,18 +230,26 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 dealwhereclause = dealwhereclause & IIf(dealwhereclause = "", "", " ") & "LEFT JOIN tblPropertyClassification PC ON P.PropertyClassificationUC_FK=PC.PropertyClassificationUC LEFT JOIN tblStatus S ON DF.DealFinancingStatusUC_FK=S.StatusUC LEFT JOIN tblLoanTypes LT ON DF.DealFinancingLoanTypeUC_FK=LT.LoanTypeUC"
 
                 ' Add the where clauses in relation to criteria in this window
+                strTempWhere1 = ""
                 If CDbl(Val(txtFinancingLoanAmountFrom.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DF.DealFinancingLoanAmount>=" & txtFinancingLoanAmountFrom.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DF.DealFinancingLoanAmount>=" & txtFinancingLoanAmountFrom.Value, eConjuctionOperator.AndOP)
                 End If
                 If CDbl(Val(txtFinancingLoanAmountTo.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DF.DealFinancingLoanAmount<=" & txtFinancingLoanAmountTo.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DF.DealFinancingLoanAmount<=" & txtFinancingLoanAmountTo.Value, eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
+                strTempWhere1 = ""
                 If IsDate(txtDealDateEnteredFrom.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DF.DealFinancingDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DF.DealFinancingDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", eConjuctionOperator.AndOP)
                 End If
                 If IsDate(txtDealDateEnteredTo.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DF.DealFinancingDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DF.DealFinancingDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
                 lngTempLongForComboValue = Val(GetComboSelectionValue(cmbFinancingLoanType))
@@ -248,32 +268,48 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
                 dealwhereclause = dealwhereclause & IIf(dealwhereclause = "", "", " ") & "LEFT JOIN tblPropertyClassification PC ON P.PropertyClassificationUC_FK=PC.PropertyClassificationUC LEFT JOIN tblStatus S ON DL.DealLeasingStatusUC_FK=S.StatusUC"
 
                 ' Add the where clauses in relation to criteria in this window
+                strTempWhere1 = ""
                 If CDbl(Val(txtLeasingMonthlyRentFrom.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingPriceMonthly>=" & txtLeasingMonthlyRentFrom.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingPriceMonthly>=" & txtLeasingMonthlyRentFrom.Value, eConjuctionOperator.AndOP)
                 End If
                 If CDbl(Val(txtLeasingMonthlyRentTo.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingPriceMonthly<=" & txtLeasingMonthlyRentTo.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingPriceMonthly<=" & txtLeasingMonthlyRentTo.Value, eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
+                strTempWhere1 = ""
                 If CDbl(Val(txtLeasingRentPerSqFtFrom.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingPricePSF>=" & txtLeasingRentPerSqFtFrom.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingPricePSF>=" & txtLeasingRentPerSqFtFrom.Value, eConjuctionOperator.AndOP)
                 End If
                 If CDbl(Val(txtLeasingRentPerSqFtTo.Value & "")) <> 0 Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingPricePSF<=" & txtLeasingRentPerSqFtTo.Value, ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingPricePSF<=" & txtLeasingRentPerSqFtTo.Value, eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
+                strTempWhere1 = ""
                 If IsDate(txtLeasingAvailableDateFrom.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingAvailability>='" & txtLeasingAvailableDateFrom.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingAvailability>='" & txtLeasingAvailableDateFrom.Text & "'", eConjuctionOperator.AndOP)
                 End If
                 If IsDate(txtLeasingAvailableDateTo.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingAvailability<='" & txtLeasingAvailableDateTo.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingAvailability<='" & txtLeasingAvailableDateTo.Text & "'", eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
+                strTempWhere1 = ""
                 If IsDate(txtDealDateEnteredFrom.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingDateTimeEntered>='" & txtDealDateEnteredFrom.Text & "'", eConjuctionOperator.AndOP)
                 End If
                 If IsDate(txtDealDateEnteredTo.Text) = True Then
-                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, "DL.DealLeasingDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", ciConjuctionOperator)
+                    strTempWhere1 = AddToWhere(strTempWhere1, "DL.DealLeasingDateTimeEntered<='" & txtDealDateEnteredTo.Text & "'", eConjuctionOperator.AndOP)
+                End If
+                If strTempWhere1 <> "" Then
+                    strFinancingDealWhere = AddToWhere(strFinancingDealWhere, strTempWhere1, ciConjuctionOperator)
                 End If
 
                 strReturnMessage = "Leasing Deal(s) Found"
@@ -291,7 +327,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
             strReturnMessage = "Contact(s) Found"
 
             ' only search for records that have a main contact
-            strPropertyWhere = strPropertyWhere & IIf(strPropertyWhere = "", "", " AND ") & "NOT MC.ABookUniqueCode IS NULL"
+            strPropertyWhere = IIf(strPropertyWhere = "", "", "(" & strPropertyWhere & ") AND ") & "NOT MC.ABookUniqueCode IS NULL"
         End If
         If CustomSearch1.FieldClause <> "" Then
             ' Add custom fields to be displayed
