@@ -168,7 +168,7 @@ Public Class PropertyList
         End If
         If gexResults.SelectedItems.Count <> 0 Then
             Dim row As Janus.Windows.GridEX.GridEXRow = TalneVio.Global.Functions.GridEx.GetSelectedRow(gexResults, False)
-            CType(gexResults.DataSource, DataTable).Rows(row.RowIndex).Delete()
+            CType(row.DataRow, DataRowView).Row.Delete()
             ' AcceptChanges drops the Deleted row from the table, so Refetch and RecordCount no
             ' longer include it.
             CType(gexResults.DataSource, DataTable).AcceptChanges()
