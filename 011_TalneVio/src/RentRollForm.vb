@@ -554,8 +554,8 @@ Public Class RentRollForm
     End Sub
 
     ''' <summary>
-    ''' row indexes both the grid and rentrollcoldatatable, so both must list rows in the same
-    ''' order. Share = footage / total × 100, e.g. 1,200 of 4,800 = 25.00.
+    ''' row is a grid row index. The share is written to the table row bound to that grid row.
+    ''' Share = footage / total × 100, e.g. 1,200 of 4,800 = 25.00.
     ''' </summary>
     Private Sub CalculatePercentOfSqFt(ByVal row As Integer, ByVal originalPercent As Double)
 
@@ -579,10 +579,10 @@ Public Class RentRollForm
         If Not Percent_Sq_Ft = 0 Then
             Percent_Sq_Ft = (Percent_Sq_Ft * 100)
         End If
-        rentrollcoldatatable.Rows(row).Item("Percent Of Sq Ft") = Percent_Sq_Ft
+        CType(gexRentRoll.GetRow(row).DataRow, DataRowView).Row.Item("Percent Of Sq Ft") = Percent_Sq_Ft
         ' Only rows whose share actually changed are marked for saving.
         If Not Percent_Sq_Ft = originalPercent Then
-            rentrollcoldatatable.Rows(row).Item("Hidden_MarkToSave") = True
+            CType(gexRentRoll.GetRow(row).DataRow, DataRowView).Row.Item("Hidden_MarkToSave") = True
         End If
 
     End Sub
@@ -644,9 +644,9 @@ Public Class RentRollForm
 
             Dim unitrow As Janus.Windows.GridEX.GridEXRow
             unitrow = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(gexRentRoll, False)
-            ' The grid row index is used as the table index. DataRow.Delete removes an added row
+            ' The table row bound to the selected grid row is deleted. DataRow.Delete removes an added row
             ' outright and only marks an existing row as deleted.
-            rentrollcoldatatable.Rows(unitrow.RowIndex).Delete()
+            CType(unitrow.DataRow, DataRowView).Row.Delete()
             Me.gexRentRoll.Refetch()
             Me.Activate_Save(Nothing, Nothing)
 
@@ -797,7 +797,7 @@ Public Class RentRollForm
 
         Dim indexcount As Integer
 
-        ' Loops over grid rows but writes by the same index into rentrollcoldatatable.
+        ' Loops over grid rows and writes into the table row bound to each grid row.
         For indexcount = 0 To gexRentRoll.RowCount - 1 Step 1
 
             CalculatePercentOfSqFt(indexcount, Val(Global.FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(gexRentRoll.GetRow(indexcount).Cells("Percent Of Sq Ft").Value & "")))
