@@ -36,6 +36,8 @@ Public Class SRImportRollbackForm
 	Protected Const PROGRESSBAR_MAX As Integer = 100
 
 	Private processing As Boolean
+
+	Private importListFailed As Boolean
 #End Region
 
 	Public Shared Sub OpenForm()
@@ -43,6 +45,7 @@ Public Class SRImportRollbackForm
 		' With tabs hidden, pages change only through SetTab.
 		frm.tabWizard.ShowTabs = False
 		frm.RefreshImportList()
+		If frm.importListFailed Then Exit Sub
 
 		' With nothing to undo, the form is never shown.
 		If frm.gexImports.RowCount = 0 Then
@@ -65,7 +68,8 @@ Public Class SRImportRollbackForm
 			lblCount.Text = gexImports.RowCount & " Import(s)"
 
 		Catch ex As Exception
-
+			importListFailed = True
+			HandleError(ex, "", False, False)
 		End Try
 
 	End Sub
