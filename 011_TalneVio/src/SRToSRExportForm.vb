@@ -156,7 +156,7 @@ Public Class SRToSRExportForm
         Try
             If Len(txtFileName.Text) > 0 Then
                 Try
-                    fbd.SelectedPath = Replace((txtFileName.Text), "\", "\\")
+                    fbd.SelectedPath = txtFileName.Text
                 Catch ex As Exception
                 End Try
             End If
