@@ -167,9 +167,11 @@ Public Class ScheduleView
                     objScheduleAppointment = e.RecurrentAppointment.RecurrencePattern.GetOccurrence(StartTimeOfDeletedAppointment)
                     calledFromWithinFunction = True
                     objScheduleAppointment(0).Delete()
+                    nosaveaddedappointment = True
                     Schedule.Appointments.Add(objScheduleAppointment(0))
                     objScheduleAppointment(0).SetValue("AppointmentsUC", objAppointment.AppointmentsUC)
                     objAppointment.RecurrencePattern = objScheduleAppointment(0).RecurrencePatternInfo
+                    nosaveaddedappointment = False
                     calledFromWithinFunction = False
                     objBusinessLogic.UpdateAppointment(objAppointment, False)
                 End If
