@@ -938,6 +938,7 @@ Public Class SecurityRightsForm
         Dim objclsTeam As ZallaLix.clsTeams
         objclsTeam = FillTeamObject()
         objTeam.SaveTeam(objclsTeam)
+        mTeamUC = Val(objclsTeam.TeamUC)
     End Sub
 
     ''' <summary>
@@ -1129,12 +1130,13 @@ Public Class SecurityRightsForm
 
         ' Commits a pending checkbox edit so the last Admin tick is saved.
         gexTeamMembers.UpdateData()
+        userstring = ""
 
         For i = 0 To dtTeamMembers.Rows.Count - 1
             objTeamMember = New ZallaLix.clsTeamMember
             objTeamMember.UserID_FK = dtTeamMembers.Rows(i).Item("HiddenUserID") & ""
             If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" And ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                userstring = IIf(userstring = "", objTeamMember.UserID_FK, ", " & objTeamMember.UserID_FK)
+                userstring = IIf(userstring = "", objTeamMember.UserID_FK, userstring & "," & objTeamMember.UserID_FK)
             End If
             objTeamMember.IsAdmin = dtTeamMembers.Rows(i).Item("Admin")
             objTeamMemberCollection.Add(objTeamMember)
