@@ -675,7 +675,7 @@ Public Class TalneVioApp
         End If
 
         'check for circular references
-        If InStr(clsSYSATRAGlobal.NetworkServer, "bin") = 0 Then
+        If InStr(Replace(clsSYSATRAGlobal.NetworkServer, "/", "\") & "\", "\bin\") = 0 Then
             If Right(clsSYSATRAGlobal.NetworkServer, 1) = "\" Or Right(clsSYSATRAGlobal.NetworkServer, 1) = "/" Then
                 clsSYSATRAGlobal.NetworkServer = clsSYSATRAGlobal.NetworkServer & "bin\"
             Else
@@ -817,7 +817,7 @@ Public Class TalneVioApp
                 AddHandler Application.ThreadException, _
                     AddressOf ExceptionHandler.OnThreadException
                 ' -- To support the ability to pass values to main.
-                For b As Integer = LBound(CmdArgs) To UBound(CmdArgs) Step 1
+                For b As Integer = LBound(CmdArgs) To Math.Min(UBound(CmdArgs), UBound(TalneVioApp.SRcmdArgs)) Step 1
                     TalneVioApp.SRcmdArgs(b) = CmdArgs(b)
                 Next
 
