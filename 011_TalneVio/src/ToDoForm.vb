@@ -270,12 +270,12 @@ Public Class ToDoForm
             ' RelatedContacts fill
             sql = "SELECT ABookUniqueCode as Value, ABookFileAs as Display FROM tblAddressBook WHERE ABookUniqueCode = -1 AND ABookUniqueCode = 0"
             RelatedContactsTable = FillListBoxWithSql(lvwRelatedContacts, sql)
-            RestrictedContacts = AddMaskedEntriesToDataTable(ToDoObject.RelatedContacts, RelatedContactsTable, "<<Restricted Contact>>", "Value", "Display")
+            RestrictedContacts = AddMaskedEntriesToDataTable("", RelatedContactsTable, "<<Restricted Contact>>", "Value", "Display")
 
             ' RelatedProperties fill
             sql = "SELECT PropertyUC as Value, PropertyFileAsName as Display FROM tblProperty WHERE PropertyUC = -1 AND PropertyUC = 0"
             RelatedPropertiesTable = FillListBoxWithSql(lvwRelatedProperties, sql)
-            RestrictedProperties = AddMaskedEntriesToDataTable(ToDoObject.RelatedProperties, RelatedPropertiesTable, "<<Restricted Property>>", "Value", "Display")
+            RestrictedProperties = AddMaskedEntriesToDataTable("", RelatedPropertiesTable, "<<Restricted Property>>", "Value", "Display")
 
             ' RelatedUsers Contacts fill
             sql = "SELECT UserID as [HiddenUC], ABookFileAs as [UserName] " & _
@@ -425,6 +425,7 @@ Public Class ToDoForm
                     ToDoObject.RelatedUsers = ToDoObject.RelatedUsers & IIf(ToDoObject.RelatedUsers = "", "", ",") & CurrentUserID
 
                     tds.SaveTodo(ToDoObject, True)
+                    mUniqueCode = ToDoObject.ToDoItemUC
                 Else
                     tds.UpdateTodo(ToDoObject, True)
                 End If
@@ -499,6 +500,9 @@ Public Class ToDoForm
 
         Catch ex As Exception
             HandleError(ex, "", False, False) ' Error in saving ToDo
+            mHasChanged = True
+            close = False
+            SaveToDo = False
         Finally
             tds = Nothing
         End Try
@@ -813,6 +817,7 @@ Public Class ToDoForm
 
 
         RelatedUsersDataTable = RelatedUsersCopy
+        mHasChanged = True
     End Function
 
     Private Sub chkPrivate_CheckedChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPrivate.CheckedChanged
@@ -837,6 +842,7 @@ Public Class ToDoForm
 
 
     Private Sub ToDoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        mInitialized = True
         ' The Users command is hidden at the SoloTalneVio level.
         If SoftwareLevel = eSoftwareLevel.eBasic Then
             cmdUsers.Visible = Janus.Windows.UI.InheritableBoolean.[False]
