@@ -183,6 +183,7 @@ Partial Public Class TransFinanceDetailsControl
             Me.txtSpreadRate.Text = frmNdea.txtSpreadRate.Text
             frmNdea.Close()
         End If
+        frmNdea.Dispose()
     End Sub
 
     ''' <summary>
