@@ -23,7 +23,8 @@ Public Class TransFinanceListControl
         " ABookFileAs AS Lender, " & _
         " DealFinancingQuoteReceivedQuote As [Loan Amount], " & _
         " DealFinancingQuoteSelected As Hidden1, " & _
-        " DealFinancingQuoteBankUC_FK As HiddenBankUC " & _
+        " DealFinancingQuoteBankUC_FK As HiddenBankUC, " & _
+        " tblAddressBook.ABookUniqueCode As HiddenLenderUC " & _
         " From TblDealFinancingQuote " & _
         "Left Join tblAddressBook on   tblAddressBook.ABookUniqueCode=CASE WHEN Coalesce( dealfinancingquotebankuc_fk, '')= '' THEN CASE WHEN Coalesce( dealfinancingquotebankeruc_fk, '') =''THEN Coalesce(dealfinancingquotebrokeruc_fk,'') ELSE Coalesce( dealfinancingquotebankeruc_fk, '') End ELSE Coalesce( dealfinancingquotebankuc_fk, '') END " & _
         " WHERE ISNULL(DealFinancingQuoteDeleted, 0) = 0 " & _
@@ -43,10 +44,10 @@ Public Class TransFinanceListControl
         If dtQuotes.Rows.Count > 0 Then
             Dim ObjBusinessContact As New SRBusinessLogic.SRBLAddressBook
             For x As Integer = 0 To dtQuotes.Rows.Count - 1
-                If IsDBNull(dtQuotes.Rows(x).Item("HiddenBankUC")) = False Then
-                    ' Only HiddenBankUC is checked, so a name that comes from the banker or broker
-                    ' reference is shown unchanged.
-                    If ObjBusinessContact.CanUserViewContact(FenriLio.PublicVariables.IdsForAllContactsLists, Val(dtQuotes.Rows(x).Item("HiddenBankUC") & ""), UserIsSalesperson) = False Then
+                If IsDBNull(dtQuotes.Rows(x).Item("HiddenLenderUC")) = False Then
+                    ' HiddenLenderUC is the contact the name comes from, whether the bank, banker or
+                    ' broker reference.
+                    If ObjBusinessContact.CanUserViewContact(FenriLio.PublicVariables.IdsForAllContactsLists, Val(dtQuotes.Rows(x).Item("HiddenLenderUC") & ""), UserIsSalesperson) = False Then
                         dtQuotes.Rows(x).Item("Lender") = "<<Restricted Contact>>"
                     End If
                 End If
@@ -78,7 +79,10 @@ Public Class TransFinanceListControl
                 AnotherQuoteIsSelected = gexQuotes.GetRow(x).Cells(3).Value
             End If
 
-            ' The first selected row wins, even when it is quoteuc itself.
+            ' The first selected row other than quoteuc itself wins.
+            If AnotherQuoteIsSelected = True AndAlso CLng(gexQuotes.GetRow(x).Cells(0).Value) = quoteuc Then
+                AnotherQuoteIsSelected = False
+            End If
             If AnotherQuoteIsSelected = True Then
                 selectedquoteuc = gexQuotes.GetRow(x).Cells(0).Value
                 Exit For
