@@ -100,6 +100,7 @@ Public Class TransactionsGridEXView
             TalneVioApp.MainForm.ShowProgressBar(100)
         End If
         TalneVioApp.MainForm.UpdateProgressBar(15)
+        Try
 
         Dim bShowUnapproved As Boolean
 
@@ -149,9 +150,10 @@ Public Class TransactionsGridEXView
 
 
             ' This flag stops a nested call from reloading while a reload is already running. It
-            ' is cleared once the reading pane is bound.
+            ' is cleared when the reload ends.
             If TalneVioApp.ab.ReloadingGridEx = False Then
                 TalneVioApp.ab.ReloadingGridEx = True
+                Try
 
                 If TalneVioApp.AppSettings.TransactionsAllMy = 0 Then
 
@@ -169,13 +171,17 @@ Public Class TransactionsGridEXView
 
                 TalneVioApp.MainForm.OnCurrentItemChanged()
                 TalneVioApp.MainForm.BindReadingPane()
+                Finally
                 TalneVioApp.ab.ReloadingGridEx = False
+                End Try
 
             End If
         End If
+        Finally
         If bWasProgressBarOn = False Then
             TalneVioApp.MainForm.HideProgressBar()
         End If
+        End Try
     End Sub
 
     ''' <summary>
@@ -289,7 +295,11 @@ Public Class TransactionsGridEXView
 
         LayoutRefreshCall = True
 
-        OnFolderViewChanged()
+        Try
+            OnFolderViewChanged()
+        Finally
+            LayoutRefreshCall = False
+        End Try
 
     End Sub
 
