@@ -21,6 +21,7 @@ Partial Public Class UserAccountsForm
         UserForm.InitializeControls()
 
         TalneVioApp.MainForm.DisplayDialogForm(UserForm)
+        UserForm.Dispose()
     End Sub
 #End Region
 
@@ -135,6 +136,7 @@ Partial Public Class UserAccountsForm
             If ManageLicenses.GetNumberLicenses() > ManageLicenses.GetNumberActiveUsers() Then
                 frm.OpenToEdit(Me, "", False, False)
             Else
+                frm.Dispose()
                 Dim frmNewUsers As New frmAddUsers
                 frmNewUsers.OpenFormForNewUser(Me)
             End If
@@ -205,8 +207,6 @@ Partial Public Class UserAccountsForm
 
     Private Sub UserAccountsForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         TalneVioApp.MainForm.CloseDialogForm(Nothing)
-        Me.Close()
-        Me.Dispose()
     End Sub
 
 
