@@ -65,6 +65,17 @@ Public Class UserDataControl
 
         ' The handlers are attached only after every field is filled, so loading values does not
         ' count as a user edit.
+        RemoveHandler txtUserName.TextChanged, AddressOf DataChanged
+        RemoveHandler txtPassword.TextChanged, AddressOf DataChanged
+        RemoveHandler txtConfirmPassword.TextChanged, AddressOf DataChanged
+        RemoveHandler cmbSecurityGroup.TextChanged, AddressOf DataChanged
+        RemoveHandler txtLastPasswordChange.TextChanged, AddressOf DataChanged
+        RemoveHandler chkLoggedIn.CheckedChanged, AddressOf DataChanged
+        RemoveHandler txtLastLoginDate.TextChanged, AddressOf DataChanged
+        RemoveHandler chkActiveUser.CheckedChanged, AddressOf DataChanged
+        RemoveHandler txtEmailUserName.TextChanged, AddressOf DataChanged
+        RemoveHandler txtEmailPassword.TextChanged, AddressOf DataChanged
+        RemoveHandler cmdTeams.Click, AddressOf DataChanged
         AddHandler txtUserName.TextChanged, AddressOf DataChanged
         AddHandler txtPassword.TextChanged, AddressOf DataChanged
         AddHandler txtConfirmPassword.TextChanged, AddressOf DataChanged
