@@ -146,6 +146,7 @@ Public Class frmAdmin
     Private Sub cmdChangePassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChangePassword.Click
         Dim frm As New frmChangePassword
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub cmdBackupDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBackupDatabase.Click
@@ -229,11 +230,13 @@ On Error Resume Next
         Else
             backupsucceeded = False
             If Not automatic Then
-                ' A False return with no error shows no message, even when the backup was started
+                ' A False return with no error shows a general message when the backup was started
                 ' by hand.
                 If Err.Number <> 0 Then
                     TalneVio.Global.MsgBoxes.StandardError("An error has occurred and database has NOT been " & _
                             "backed up!" & vbCrLf & vbCrLf & Err.Number & ":" & Err.Description, "Not Backed Up")
+                Else
+                    TalneVio.Global.MsgBoxes.StandardError("Your database has NOT been backed up.", "Not Backed Up")
                 End If
             End If
         End If
@@ -278,8 +281,8 @@ On Error Resume Next
                     ' A backup tagged "BackupBeforeRestore" is taken automatically, so no prompt
                     ' appears. Its result is not checked, and the restore goes ahead either way.
                     BackupDatabase(, True, "BackupBeforeRestore")
-                    ' If this returns False while Err is 0, no branch exits, and the code carries
-                    ' on to the restart below.
+                    ' If this returns False while Err is 0, a message is shown and the restart
+                    ' below is skipped.
                     If sradmin.RestoreDatabase(dbname, restorefile, pwd) Then
                         If Err.Number = 0 Then
                             TalneVio.Global.MsgBoxes.StandardInformation("Database has been restored successfully!" & vbCrLf & vbCrLf & _
@@ -294,6 +297,9 @@ On Error Resume Next
                         If Err.Number <> 0 Then
                             TalneVio.Global.MsgBoxes.StandardError("An error has occurred and database has NOT been restored!" & vbCrLf & vbCrLf & _
                                      Err.Number & ":" & Err.Description, "Not Restored")
+                            Exit Sub
+                        Else
+                            TalneVio.Global.MsgBoxes.StandardError("The database has NOT been restored!", "Not Restored")
                             Exit Sub
                         End If
                     End If
