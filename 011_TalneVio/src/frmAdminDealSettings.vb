@@ -47,12 +47,16 @@ Public Class frmAdminDealSettings
 
     ''' <summary>
     ''' Writes the choice into the shared settings, then returns the result of the database save.
+    ''' The previous value is put back in memory when the database save fails.
     ''' </summary>
     Private Function SaveSettings() As Boolean
+        Dim previousFileNumberType As Object
         With ZallaLix.Global.PublicVariables.AdminSettings
+            previousFileNumberType = .DealSettings.FileNumberType
             FillDealSettingsObject(.DealSettings) 'update the property in memory
         End With
         SaveSettings = ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.SaveSettingsToDb
+        If Not SaveSettings Then ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.FileNumberType = previousFileNumberType
         Me.cmdSave.Enabled = False
     End Function
 
