@@ -67,7 +67,7 @@ Public Class frmAdminDocumentSettings
         'Save the changes to the database
         blnSaved = ZallaLix.Global.PublicVariables.AdminSettings.DocumentSettings.SaveSettingsToDb()
 
-        cmdSave.Enabled = False
+        If blnSaved Then cmdSave.Enabled = False
 
         Return blnSaved
 
