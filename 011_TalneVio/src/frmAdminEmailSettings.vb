@@ -215,8 +215,8 @@ Public Class frmAdminEmailSettings
         ' hold the new values even when SaveSettingsToDb returns False.
         Me.FillEmailSettingsObject(ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings)
         SaveSettings = ZallaLix.Global.PublicVariables.AdminSettings.EmailSettings.SaveSettingsToDb()
-        ' Save is disabled whether or not the database save succeeded.
-        cmdSave.Enabled = False
+        ' Save is disabled only when the database save succeeded.
+        If SaveSettings = True Then cmdSave.Enabled = False
     End Function
 
 #End Region
