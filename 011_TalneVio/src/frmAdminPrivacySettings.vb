@@ -71,7 +71,7 @@ Public Class frmAdminPrivacySettings
         Dim success As Boolean = blAdmin.UpdateAdminSettings(Admin)
         ' The cached settings are reloaded whether or not the update succeeded.
         PublicVariables.AdminSettings = blAdmin.GetAdminSettings()
-        cmdSave.Enabled = False
+        If success Then cmdSave.Enabled = False
         Return success
 
     End Function
