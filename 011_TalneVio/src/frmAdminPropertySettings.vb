@@ -83,7 +83,7 @@ Public Class frmAdminPropertySettings
         'Store Back in the Object for later retrieval
         saved = ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.SaveSettingsToDb()
 
-        cmdSave.Enabled = False
+        If saved Then cmdSave.Enabled = False
         Return saved
     End Function
 
