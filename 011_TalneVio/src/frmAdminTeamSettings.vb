@@ -45,6 +45,7 @@ Public Class frmAdminTeamSettings
 
     Private Function SaveSettings() As Boolean
 
+        Dim blnWasEnabled As Boolean = (ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True")
         FillTeamSettingsObject(ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings)
         ' This is the function's result. The team steps below do not change it.
         SaveSettings = ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.SaveSettingsToDb()
@@ -52,7 +53,7 @@ Public Class frmAdminTeamSettings
         'if we are enabling teams, then we need to delete the layout file, 
         'after terminating all other running SR instances 
         '(as of version 2.2.3, only can do one or the other)
-        If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
+        If SaveSettings AndAlso Not blnWasEnabled AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" Then
 
             'make sure that we are an admin
             Dim objTeamMember As New ZallaLix.clsTeamMember
@@ -73,7 +74,7 @@ Public Class frmAdminTeamSettings
             DeleteLayoutFileAndRestart()
         End If
 
-        cmdSave.Enabled = False
+        If SaveSettings Then cmdSave.Enabled = False
 
     End Function
 
