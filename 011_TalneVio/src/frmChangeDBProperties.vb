@@ -121,6 +121,7 @@ Public Class frmChangeDBProperties
                 DBServer = Me.txtServerName.Text
                 If Me.txtPassword.Visible = True Then DBDecrytPassword = Me.txtPassword.Text
                 DBDatabase = Me.txtDatabaseName.Text
+                Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
                 Me.Dispose()
             End If
