@@ -68,7 +68,7 @@ Partial Public Class frmChangePassword
         Me.txtNewPassword.AutoScrollMargin = New System.Drawing.Size(0, 0)
         Me.txtNewPassword.AutoScrollMinSize = New System.Drawing.Size(0, 0)
         Me.txtNewPassword.AutoScrollPosition = New System.Drawing.Point(0, 0)
-        Me.txtNewPassword.Font = New System.Drawing.Font("Wingdings", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtNewPassword.Font = New System.Drawing.Font("Wingdings", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
         Me.txtNewPassword.Location = New System.Drawing.Point(144, 72)
         Me.txtNewPassword.Name = "txtNewPassword"
         Me.txtNewPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(108)
