@@ -205,7 +205,10 @@ Public Class frmChoose
 
         ' A Limit of 0 means no limit. Otherwise Add is disabled once the chosen count reaches
         ' Limit, and double-click adding follows this because it checks cmdAdd.Enabled.
-        If Limit <> 0 And gexChosen.RowCount = Limit Then cmdAdd.Enabled = False
+        If Limit <> 0 And gexChosen.RowCount >= Limit Then cmdAdd.Enabled = False
+        If Limit <> 0 And gexChosen.RowCount + gexAll.RowCount > Limit Then cmdAddAll.Enabled = False
+
+        selectedindex = -1
 
         If gexAll.RowCount > 0 Then
             gexAll.SelectedItems.Clear()
