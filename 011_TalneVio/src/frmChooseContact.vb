@@ -185,7 +185,7 @@ Public Class frmChooseContact
             cmdAddNewContact.Visible = False
         Else
             lblNumContacts.Visible = False
-            cmdAddNewContact.Visible = True
+            cmdAddNewContact.Visible = mteamUC < 0
         End If
 
 
@@ -402,10 +402,13 @@ Public Class frmChooseContact
             cmdRemoveAll.Enabled = cmdRemove.Enabled
         End If
 
-        ' Add is disabled only when the chosen count equals Limit exactly. Limit 0 never disables
-        ' it.
-        If Limit <> 0 And gexChosen.RowCount = Limit Then
+        ' Add is disabled once the chosen count reaches Limit, and Add All when moving every
+        ' available row would go past it. Limit 0 never disables them.
+        If Limit <> 0 And gexChosen.RowCount >= Limit Then
             cmdAdd.Enabled = False
+        End If
+        If Limit <> 0 And gexChosen.RowCount + gexAll.RowCount > Limit Then
+            cmdAddAll.Enabled = False
         End If
 
         If gexAll.RowCount > 0 Then
@@ -579,6 +582,7 @@ Public Class frmChooseContact
                 FullDataSet = CreateFullDataSet(HoldSQL, CurrentFilter & " OR ABookUniqueCode = " & abukundo.ToString)
             End If
             Functions.GridEx.FillGridExWithDataTable(Me.gexAll, Me.FullDataSet, False, False, True, False, False, False)
+            SyncDataTables(Me.FullDataSet, Me.ChosenDataset)
 
             Dim rindex As Integer
             rindex = CType(Functions.Data.FindInDataTableGetIndex(FullDataSet, "HiddenValue", abukundo.ToString, -1L), Integer)
