@@ -39,6 +39,7 @@ Partial Public Class frmChooseOption
 
         SetUpOptions()
 
+        ReturnValue = -1
         Me.ShowDialog()
 
         ' ShowDialog blocks until OK or Cancel sets the shared ReturnValue and closes the form.
