@@ -162,7 +162,7 @@ Partial Class frmDealFinancingQuoteDetails
         '
         'SrButton1
         '
-        Me.SrButton1.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.SrButton1.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.SrButton1.ForeColor = System.Drawing.Color.SteelBlue
         Me.SrButton1.Location = New System.Drawing.Point(286, 152)
         Me.SrButton1.Name = "SrButton1"
