@@ -63,8 +63,8 @@ Public Class frmEmailProgress
 
         ToEmailAddresses = Split(f.txtEmailAddressTo.Text, ";")
         ToEmailContactUCs = Split(f.ToEmailContactUCs, ",")
-        ' Split returns one element for an empty To box, so the loop still runs once with an empty
-        ' address.
+        ' Split returns one element for an empty To box, and an empty element after a trailing
+        ' ";"; such empty addresses are skipped below.
         intNumberOfEmails = ToEmailAddresses.Length
 
         ' i is still 0 here, so this reads "0 out of N".
@@ -75,7 +75,7 @@ Public Class frmEmailProgress
             ' Cancel is only seen between emails, and Exit Sub skips FinishedProcess.
             If CancelProcess Then
                 Exit Sub
-            Else
+            ElseIf Trim(ToEmailAddresses(i)) <> "" Then
                 ToEmailAddress = ToEmailAddresses(i)
                 If EmailingFromTemplate = True Then
                     ' ToEmailContactUCs must hold a numeric UC at the same index as each address.
