@@ -73,7 +73,11 @@ Public Class frmLeadResponse
             Select Case TalneVio.[Global].MsgBoxes.WouldYouLikeToSave()
                 Case DialogResult.Yes
                     'Save Call Back information first
-                    If SaveResponseInfo() = False Then ExitWithOutSave = True
+                    If SaveResponseInfo() = False Then
+                        ExitWithOutSave = True
+                    Else
+                        Caller.LeadResponseOccured = True
+                    End If
                 Case DialogResult.Cancel
                     ExitWithOutSave = True
                 Case DialogResult.No
