@@ -59,6 +59,9 @@ Public Class frmLogin
             End If
         Catch exep As Exception
             ErrorHandling.HandleError(exep)
+            If Me.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+            End If
         End Try
 
         ' Any result other than None ends the dialog here: success, LoginTasks failure, an
