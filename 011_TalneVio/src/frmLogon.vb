@@ -219,6 +219,6 @@ Public Class frmLogon
     End Sub
 
     Private Sub frmLogon_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Close()
+
     End Sub
 End Class
