@@ -131,10 +131,10 @@ Public Class frmProfileWizard
         If uiTabProfileControl.SelectedIndex = num And Not refresh Then Exit Sub
         uiTabProfileControl.SelectedIndex = num
         uiTabProfileControl.Focus()
-        ' A commercial profile ends after Criteria A, because SaveTab hides C, D and E for it.
-        ' Criteria B is skipped only because Search replaces Next there.
-        If num = eProfileTabs.eCriteriaE Or (num = eProfileTabs.eCriteriaA And optCommercial.Checked) Then
-            'criteria E or commercial A next = search
+        ' A commercial profile ends after Criteria B, because SaveTab hides C, D and E for it.
+        ' Search replaces Next on Criteria B for it.
+        If num = eProfileTabs.eCriteriaE Or (num = eProfileTabs.eCriteriaB And optCommercial.Checked) Then
+            'criteria E or commercial B next = search
             cmdNext.Text = "Search"
         Else
             cmdNext.Text = "Next -->"
