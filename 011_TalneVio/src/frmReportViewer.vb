@@ -266,7 +266,7 @@ Public Class frmReportViewer
                     Dim myFileDialog As New SaveFileDialog
                     myFileDialog.AddExtension = True
                     myFileDialog.Title = "Save Report As:"
-                    myFileDialog.InitialDirectory = "%USERPROFILE%\My Documents"
+                    myFileDialog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
                     myFileDialog.Filter = (FenriLio.Functions.Document.GetFileTypeFilterString("PDF"))
                     ' The wizard's progress bar is paused while the modal dialog is open and
                     ' resumed afterwards.
@@ -354,6 +354,8 @@ Public Class frmReportViewer
 
                     End If
             End Select
+            myReport.Close()
+            myReport.Dispose()
             myReport = Nothing
             Return True
         Catch ex As CrystalDecisions.CrystalReports.Engine.LogOnException

@@ -94,6 +94,9 @@ namespace CrystalDecisions.CrystalReports.Engine
         /// <summary>Takes the report file's name; the layout in it is not read.</summary>
         public void Load(string filename) { FileName = filename; }
 
+        /// <summary>Lets go of the loaded report and its data.</summary>
+        public void Close() { Tables.Clear(); FileName = ""; }
+
         public void SetDataSource(object dataSet)
         {
             Tables.Clear();
