@@ -67,6 +67,7 @@ Partial Public Class frmReportWizard
                     ' leasing=3. Brokerage plus leasing gives "2,3"; all three give "1,2,3".
                     ' Financing assigns rather than appends, so it starts the list.
                     If myReportCriteria.financingSelected = True Then : myReportCriteria.selectedDealTypes = CStr(1)
+                    Else : myReportCriteria.selectedDealTypes = ""
                     End If
                     If myReportCriteria.brokerageSelected = True Then
                         If Len(myReportCriteria.selectedDealTypes) > 0 Then : myReportCriteria.selectedDealTypes &= "," & 2
@@ -238,7 +239,8 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                         strAddendedSortByText2 = strAddendedSortByText2 & " " & strAscDesc
                         ' Each later key rebuilds SortBy from the earlier parts, e.g. "A ASC,B
                         ' DESC" or "A ASC,B DESC,C ASC".
-                        myReportCriteria.SortBy = strAddendedSortByText1 & "," & strAddendedSortByText2
+                        myReportCriteria.SortBy = strAddendedSortByText2
+                        If Len(strAddendedSortByText1) > 0 Then myReportCriteria.SortBy = strAddendedSortByText1 & "," & myReportCriteria.SortBy
                     End If
                     If Me.cmbSort3.Text <> "" Then
                         strSortByValue3 = ComboBox.GetComboSelectionValue(Me.cmbSort3)
@@ -247,7 +249,9 @@ myReportCriteria.isResidential = True) Or (myReportCriteria.reportMode = clsRepo
                         Else : strAscDesc = "DESC"
                         End If
                         strAddendedSortByText3 = strAddendedSortByText3 & " " & strAscDesc
-                        myReportCriteria.SortBy = strAddendedSortByText1 & "," & strAddendedSortByText2 & "," & strAddendedSortByText3
+                        myReportCriteria.SortBy = strAddendedSortByText3
+                        If Len(strAddendedSortByText2) > 0 Then myReportCriteria.SortBy = strAddendedSortByText2 & "," & myReportCriteria.SortBy
+                        If Len(strAddendedSortByText1) > 0 Then myReportCriteria.SortBy = strAddendedSortByText1 & "," & myReportCriteria.SortBy
                     End If
                 End If
             Case clsReportCriteria.eReportTabs.eContactGrouping
