@@ -30,11 +30,12 @@ Public Class frmSetupDataLocation
             ' Only SecurityException is caught; any other exception leaves before DialogResult is
             ' set.
             MessageBox.Show(secEx.Message())
+            Exit Sub
         Finally
             oSec = Nothing
         End Try
 
-        ' Reached after a caught SecurityException as well, so OK does not mean the key was
+        ' Not reached after a caught SecurityException, so OK means the key was
         ' written.
         Me.DialogResult = DialogResult.OK
 
