@@ -30,12 +30,12 @@ Partial Public Class frmSplash
 
         Dim TestResult As String = ""
 
-        Dim objDBTest As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+        Dim objDBTest As ZallaLix.SYSATRABase
 
         Try
             ' A failure here or in the inner Catch lands in the outer Catch, which treats it as an
             ' unreachable server and offers a new data location.
-            Dim objDB As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+            objDBTest = New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
 
             Try
                 ' The timer stays off during the check and updates so Tick cannot run again every
@@ -80,6 +80,7 @@ Partial Public Class frmSplash
             End If
 
             tmrTimer.Enabled = True
+            Exit Sub
         End Try
 
         Me.Hide()
