@@ -25,7 +25,7 @@ Public Class frmSplashPro
     Private Sub tmrTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrTimer.Tick
         'set up a dummy object to test the connection to the database
         Dim strError As String = ""
-        Dim objBase As New SYSATRABase("TalneVio LLC", "TalneVio")
+        Dim objBase As SYSATRABase
         'after the form has been loaded, spend the next 3 seconds initializing
         'a database object and testing the connection that it can make.
         Dim objTalneVio As SYSATRABase
@@ -33,6 +33,7 @@ Public Class frmSplashPro
             ' An exception from this constructor reaches the outer Catch, which offers data
             ' location setup. Failures after this point reach the inner Catch and end the program.
             objTalneVio = New SYSATRABase("TalneVio LLC", "TalneVio")
+            objBase = objTalneVio
             Try
                 ' Stop the timer before the connection test and updates so it cannot tick again
                 ' while this work or a dialog is running.
@@ -70,6 +71,7 @@ Public Class frmSplashPro
                 End
             End If
             tmrTimer.Enabled = True
+            Exit Sub
         End Try
 
         'close this splash form when done with our updates
