@@ -152,11 +152,11 @@ Partial Public Class frmStartup
 
         ' In EditCompanyInfo mode the first and last names are not required.
         If openMode <> "EditCompanyInfo" Then
-            If Len(Trim(txtLastName.Text)) = 0 Then
+            If Len(Trim(txtLastName1.Text)) = 0 Then
                 msg = msg & " Last Name " & ControlChars.NewLine
             End If
 
-            If Len(Trim(txtFirstName.Text)) = 0 Then
+            If Len(Trim(txtFirstName1.Text)) = 0 Then
                 msg = msg & " First Name " & ControlChars.NewLine
             End If
         End If
