@@ -222,7 +222,7 @@ Public Class frmStatusHistory
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Dim bl As New SRBusinessLogic.SRBLStatusHistory
         Dim statusHistoryUC As Long
-        If Me.gexStatusHistory.SelectedItems(0).GetRow.Cells("HiddenUC").Text <> "" Then
+        If Me.gexStatusHistory.SelectedItems.Count > 0 AndAlso Me.gexStatusHistory.SelectedItems(0).GetRow.Cells("HiddenUC").Text <> "" Then
             statusHistoryUC = CLng(Me.gexStatusHistory.SelectedItems(0).GetRow.Cells("HiddenUC").Text)
             bl.DeleteStatusHistory(statusHistoryUC)
             Me.FillStatusHistoryGridEx(currentDealType)
