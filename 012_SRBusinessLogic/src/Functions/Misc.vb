@@ -66,7 +66,7 @@ Public Class Misc
                 Else
                     done = True
                 End If
-            Loop Until done
+            Loop Until done Or str = ""
             result = Val(saved_num)
 
         Catch ex As Exception
@@ -317,6 +317,8 @@ Labl1:
                 End Select
         End Select
 
+        g.Dispose()
+        ctl.Dispose()
         Return result
     End Function
 
@@ -369,6 +371,8 @@ Labl1:
                 End Select
         End Select
 
+        g.Dispose()
+        ctl.Dispose()
         Return result
     End Function
 
