@@ -136,8 +136,10 @@ Public Class PickPictureForm
 
 	Private Sub cmdSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelect.Click
 		Dim row As Janus.Windows.GridEX.GridEXSelectedItem
+		Dim picked As Boolean = False
 		For Each row In gexList.SelectedItems
 			If row.RowType = Janus.Windows.GridEX.RowType.Record Then
+				picked = True
 				If CBool(row.GetRow.Cells("HiddenDocumentIsLinkToComputer").Text) Or CBool(row.GetRow.Cells("HiddenDocumentLocationChosenByUser").Text) Then
 					photopath = (row.GetRow.Cells("HiddenDocumentPath").Text)
 				Else
@@ -147,6 +149,9 @@ Public Class PickPictureForm
 				Exit For
 			End If
 		Next
+		If Not picked Then
+			photopath = ""
+		End If
 		Me.Close()
 		Me.Dispose()
 	End Sub
@@ -170,14 +175,21 @@ Public Class PickPictureForm
 	Private Sub updatePreviewPicture()
 		Try
 			Dim row As GridEXSelectedItem
+			Dim newImage As Image
+			Dim oldImage As Image
 			For Each row In gexList.SelectedItems
 				If row.RowType = Janus.Windows.GridEX.RowType.Record Then
 					If CBool(row.GetRow.Cells("HiddenDocumentIsLinkToComputer").Text) Or CBool(row.GetRow.Cells("HiddenDocumentLocationChosenByUser").Text) Then
 						' A file that fails to load leaves the previous preview in place, and the
 						' error is dropped.
-						picturePreview.Image = Image.FromFile(row.GetRow.Cells("HiddenDocumentPath").Text)
+						newImage = Image.FromFile(row.GetRow.Cells("HiddenDocumentPath").Text)
 					Else
-						picturePreview.Image = Image.FromFile(photopath & "\" & (row.GetRow.Cells("HiddenDocumentPath").Text))
+						newImage = Image.FromFile(photopath & "\" & (row.GetRow.Cells("HiddenDocumentPath").Text))
+					End If
+					oldImage = picturePreview.Image
+					picturePreview.Image = newImage
+					If oldImage IsNot Nothing Then
+						oldImage.Dispose()
 					End If
 				End If
 			Next
