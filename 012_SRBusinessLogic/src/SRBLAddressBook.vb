@@ -532,6 +532,9 @@ Public Class SRBLAddressBook
             End If
         End If
 
+        If SelectStr = "" Then
+            Return 0
+        End If
         filter = IIf(filter <> "", IIf(SelectStr <> "", filter & " AND (" & SelectStr & ")", filter), IIf(SelectStr <> "", SelectStr, ""))
         If filter <> "" Then
             filter = "(" & filter & ")"
