@@ -82,12 +82,14 @@ Public Class SRBLAdmin
         'encrypt the password
         Email.UserPassword = ec.Encrypt(Email.UserPassword)
 
-        ' If this call throws, the restore below is skipped and Email.UserPassword keeps the
-        ' encrypted value.
-        UpdateAdminEmailSettings = objAdmin.UpdateAdminEmailSettings(Email)
-
-        'reset to the backup'ed decrypted password
-        Email.UserPassword = ecpass
+        ' If this call throws, the restore below still runs and Email.UserPassword gets the
+        ' plain value back.
+        Try
+            UpdateAdminEmailSettings = objAdmin.UpdateAdminEmailSettings(Email)
+        Finally
+            'reset to the backup'ed decrypted password
+            Email.UserPassword = ecpass
+        End Try
     End Function
 
     Public Function GetAdminDealSettings() As clsAdmin.clsDealSettings
