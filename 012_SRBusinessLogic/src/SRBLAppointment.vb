@@ -21,16 +21,16 @@ Public Class SRBLAppointment
     ''' SaveRelated defaults to False, so a call that omits it passes False to the data layer.
     ''' </summary>
     Public Function SaveAppointment(ByVal Appointment As clsAppointment, Optional ByVal SaveRelated As Boolean = False) As Boolean
-        objAppointment.SaveAppointment(Appointment, SaveRelated)
+        Return objAppointment.SaveAppointment(Appointment, SaveRelated)
     End Function
 
     Public Function UpdateAppointment(ByVal Appointment As clsAppointment, Optional ByVal SaveRelated As Boolean = False) As Boolean
-        objAppointment.UpdateAppointment(Appointment, SaveRelated)
+        Return objAppointment.UpdateAppointment(Appointment, SaveRelated)
     End Function
 
     Public Function DeleteAppointment(ByVal AppointmentsUC As Integer, ByVal UserID As String) As Boolean
         'Deletes an Appointment in the DB
-        objAppointment.DeleteAppointment(AppointmentsUC, UserID)
+        Return objAppointment.DeleteAppointment(AppointmentsUC, UserID)
     End Function
 
     Public Function GetAppointment(ByVal AppointmentsUC As Integer, ByVal UserID_FK As String) As clsAppointment
@@ -91,7 +91,7 @@ Public Class SRBLAppointment
     ''' </summary>
     Public Function UpdateAppointment(ByVal AppointmentsUC As Integer, ByVal AppointmentLayout As String, ByVal UserID_FK As String) As Boolean
         Try
-            objAppointment.UpdateAppointment(AppointmentsUC, AppointmentLayout, UserID_FK)
+            Return objAppointment.UpdateAppointment(AppointmentsUC, AppointmentLayout, UserID_FK)
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         End Try
