@@ -150,7 +150,7 @@ Public Class SRBLCommissions
                     ' gives 250 and text with no leading digits gives 0, which triggers the
                     ' fallback.
                     Dim bid As clsDealBrokerageBid = GetBidFromDealBrokerageObject(deal, quoteofferuc)
-                    comms.CommissionBusinessAmount = CStr(Val(bid.DealBrokerageBidBuyerLastPrice))
+                    If Not bid Is Nothing Then comms.CommissionBusinessAmount = CStr(Val(bid.DealBrokerageBidBuyerLastPrice))
 
                     ' if the accepted bid is zero - then fall back to the price on the deal, or do we care ???
                     If Val(comms.CommissionBusinessAmount) = 0.0# Then
@@ -161,11 +161,11 @@ Public Class SRBLCommissions
                     ' quote "0", amount requested "0" and loan amount "1500000" give
                     ' "1500000".
                     Dim quote As clsDealFinancingQuote = GetQuoteFromDealFinancingObject(deal, quoteofferuc)
-                    comms.CommissionBusinessAmount = CStr(Val((quote.DealFinancingQuoteReceivedQuote)))
+                    If Not quote Is Nothing Then comms.CommissionBusinessAmount = CStr(Val((quote.DealFinancingQuoteReceivedQuote)))
 
                     ' if the accepted quote is zero - then fall back to the price on the deal, or do we care ???
                     If Val(comms.CommissionBusinessAmount) = 0.0# Then
-                        comms.CommissionBusinessAmount = CStr(Val((quote.DealFinancingQuoteAmountRequested)))
+                        If Not quote Is Nothing Then comms.CommissionBusinessAmount = CStr(Val((quote.DealFinancingQuoteAmountRequested)))
 
                         If Val(comms.CommissionBusinessAmount) = 0.0# Then
                             comms.CommissionBusinessAmount = CStr(Val(CType(deal, clsDealFinancing).DealFinancingLoanAmount))
@@ -175,11 +175,13 @@ Public Class SRBLCommissions
                     ' Leasing falls back from the tenant's last price to the landlord's last
                     ' price on the same offer. The deal's own fields are not used.
                     Dim offer As clsDealLeasingOffer = GetOfferFromDealLeasingObject(deal, quoteofferuc)
-                    comms.CommissionBusinessAmount = CStr(Val(offer.DealLeasingOfferTenantLastPrice))
+                    If Not offer Is Nothing Then
+                        comms.CommissionBusinessAmount = CStr(Val(offer.DealLeasingOfferTenantLastPrice))
 
-                    ' if the accepted offer is zero - then fall back to the price on the deal, or do we care ???
-                    If Val(comms.CommissionBusinessAmount) = 0.0# Then
-                        comms.CommissionBusinessAmount = CStr(Val(offer.DealLeasingOfferLandlordLastPrice))
+                        ' if the accepted offer is zero - then fall back to the price on the deal, or do we care ???
+                        If Val(comms.CommissionBusinessAmount) = 0.0# Then
+                            comms.CommissionBusinessAmount = CStr(Val(offer.DealLeasingOfferLandlordLastPrice))
+                        End If
                     End If
                 Case Else
             End Select
