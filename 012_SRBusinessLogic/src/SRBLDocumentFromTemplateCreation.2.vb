@@ -113,8 +113,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 'newdocname is the new name of the Document
                 Select Case DocTemplateType
                     Case "dot", "doc"
-                        If i = LBound(recordids) Then
-                            ' Word starts when the first index is processed, and later records
+                        If appWord Is Nothing Then
+                            ' Word starts when the first record is processed, and later records
                             ' reuse the same instance.
                             appWord = Misc.CreateTheObject("Word.Application", "localhost")
                             newdoc = appWord.Documents.Add(doctemplatespath & "\" & objDOCTemplate.DocTemplatePath)
@@ -189,7 +189,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         End If
 
                     Case "xlt", "xls"
-                        If i = LBound(recordids) Then
+                        If appWord Is Nothing Then
                             appWord = Misc.CreateTheObject("Excel.Application", "localhost")
                             newdoc = appWord.Workbooks.Add(doctemplatespath & "\" & objDOCTemplate.DocTemplatePath)
                             appWord.visible = False
@@ -225,7 +225,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 ' Blanked ids leave empty entries in the list. Example: ids "", "7", "9" join to
                 ' ",7,9", and the leading comma is dropped to give "7,9".
                 RemovedIDs = Join$(recordids, ",")
-                RemovedIDs = Replace(RemovedIDs, ",,", ",")
+                Do While InStr(RemovedIDs, ",,") > 0
+                    RemovedIDs = Replace(RemovedIDs, ",,", ",")
+                Loop
                 If Left(RemovedIDs, 1) = "," Then RemovedIDs = Right(RemovedIDs, Len(RemovedIDs) - 1)
                 If Right(RemovedIDs, 1) = "," Then RemovedIDs = Left(RemovedIDs, Len(RemovedIDs) - 1)
                 recordids = Split(RemovedIDs, ",")
