@@ -61,7 +61,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     mtrs = objWorksheet.Find(strSearch)
 
                     If Not mtrs Is Nothing Then
+                        Dim visitedAddresses As New System.Collections.Generic.List(Of String)
                         Do Until mtrs Is Nothing
+                            visitedAddresses.Add(CStr(mtrs.Address))
                             strLine = LCase(mtrs.text)
                             strLine = Replace(mtrs.text, strStartQual, "@@@" & strStartQual) 'put the qualified line into a string variable
                             strLine = Replace(strLine, strEndQual, strEndQual & "@@@")
@@ -110,6 +112,9 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                 End If
                             End If
                             mtrs = objWorksheet.FindNext(mtrs)  'increment the found qualifiers collection to the next one
+                            If Not mtrs Is Nothing AndAlso visitedAddresses.Contains(CStr(mtrs.Address)) Then
+                                mtrs = Nothing
+                            End If
                         Loop
                     End If
                 End If

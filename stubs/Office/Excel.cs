@@ -254,6 +254,9 @@ namespace Microsoft.Office.Interop.Excel
         internal void Each(Action<Cell> a) { for (int r = R1; r <= R2; r++) for (int c = C1; c <= C2; c++) a(Sheet.CellAt(r, c, true)); }
 
         public int Row => R1;
+        /// <summary>The absolute address, "$B$3" or "$A$1:$C$4".</summary>
+        public string Address => Abs(R1, C1) + (R1 == R2 && C1 == C2 ? "" : ":" + Abs(R2, C2));
+        private static string Abs(int r, int c) { var s = ""; for (; c > 0; c = (c - 1) / 26) s = (char)('A' + (c - 1) % 26) + s; return "$" + s + "$" + r; }
         public int Column => C1;
         public int Count => view == View.Rows ? R2 - R1 + 1 : view == View.Columns ? C2 - C1 + 1 : (R2 - R1 + 1) * (C2 - C1 + 1);
         public Range Rows => new Range(Sheet, R1, C1, R2, C2, View.Rows);
