@@ -174,7 +174,6 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         Select Case origtext Like "<</photo*/>>" Or origtext Like "<</picture*/>>" Or origtext Like "<</logo*/>>"
                             Case True
                                 ReplacePictureInWord(objDoc, textRange, tableuc, recorduc, matchcol)
-                                .execute()
                                 textRange.text = ""
                             Case Else
                                 textRange.text = ie.GetFieldValue(textRange.text, matchcol, , )
