@@ -92,7 +92,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
             ' and email recipient branches never read thismatch.
             If thismatch Is Nothing And secondqualifier <> "" Then
                 'guess not -- do the object first
-                Call FillMatchCollection(matchcol, secondqualifier & "-")
+                Call FillMatchCollection(matchcol, secondqualifier & "-", emailrecipientcontactuc)
                 thismatch = matchcol.GetQualifierMatch(secondqualifier)
                 If thismatch Is Nothing Then
                     ' The parent could not be resolved, so nothing is added for this qualifier.
@@ -315,7 +315,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     ' A zero or empty financing key means the deal has no saved row, so there are
                     ' no quote rows to list.
                     If Val(resultstring) = 0 Then 'so no quote on original deal
-                        newmatch.obj = New SRBLDealFinancingQuote().GetDealFinancingQuote(CLng(tempstring))
+                        newmatch.obj = New clsDealFinancingQuote
                         matchcol.Add(newmatch)
                     Else
                         ' Lists only the quotes whose DealFinancingQuoteDealFinancingUC_FK is this
@@ -490,6 +490,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             MsgBoxStyle.Question _
                                             Or MsgBoxStyle.YesNoCancel, "Create?") = MsgBoxResult.Yes Then
                                     newmatch.obj = New clsDealFinancingQuote
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
@@ -501,6 +502,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             Or MsgBoxStyle.YesNoCancel, "Choose?") = MsgBoxResult.Yes Then
                                     tempstring = rs.Rows(0).Item("Hidden_UC") & ""
                                     newmatch.obj = New SRBLDealFinancingQuote().GetDealFinancingQuote(CLng(tempstring))
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
@@ -574,6 +576,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             MsgBoxStyle.Question _
                                             Or MsgBoxStyle.YesNoCancel, "Create?") = MsgBoxResult.Yes Then
                                     newmatch.obj = New clsDealBrokerageBid
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
@@ -585,6 +588,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             Or MsgBoxStyle.YesNoCancel, "Choose?") = MsgBoxResult.Yes Then
                                     tempstring = rs.Rows(0).Item("Hidden_UC") & ""
                                     newmatch.obj = New SRBLDealBrokerageBid().GetDealBrokerageBid(CLng(tempstring))
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
@@ -662,6 +666,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             MsgBoxStyle.Question _
                                             Or MsgBoxStyle.YesNoCancel, "Create?") = MsgBoxResult.Yes Then
                                     newmatch.obj = New clsDealLeasingOffer
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
@@ -673,6 +678,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                                             Or MsgBoxStyle.YesNoCancel, "Choose?") = MsgBoxResult.Yes Then
                                     tempstring = rs.Rows(0).Item("Hidden_UC") & ""
                                     newmatch.obj = New SRBLDealLeasingOffer().GetDealLeasingOffer(CLng(tempstring))
+                                    matchcol.Add(newmatch)
                                 Else
                                     status = False
                                 End If
