@@ -200,13 +200,14 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         tim = System.Drawing.Bitmap.FromFile(filename)
         PictureWidth = tim.Size.Width
         PictureHeight = tim.Size.Height
+        tim.Dispose()
 
     End Sub
 
     Public Function ReplaceEmbeddedExcelInWord(ByVal objShp As Object, ByVal objOffice As Object, ByVal objDoc As Object, ByVal matchcol As clsQualifierMatchCollection, ByVal tableuc As Long, ByVal recorduc As Long) As Boolean
         ReplaceEmbeddedExcelInWord = False
         ''Embedded Excel Replacement code is here.
-        If objShp.Type = eOfficeEnums.wdFindContinue Or objShp.Type = eOfficeEnums.wdInlineShapeLinkedOLEObject Or objShp.Type = eOfficeEnums.msoEmbeddedOLEObject Or objShp.Type = eOfficeEnums.msoLinkedOLEObject Then
+        If (TypeName(objShp) = "InlineShape" And (objShp.Type = eOfficeEnums.wdFindContinue Or objShp.Type = eOfficeEnums.wdInlineShapeLinkedOLEObject)) Or (TypeName(objShp) <> "InlineShape" And (objShp.Type = eOfficeEnums.msoEmbeddedOLEObject Or objShp.Type = eOfficeEnums.msoLinkedOLEObject)) Then
             Dim tempShape As Object
             Dim objExcel As Object
             objExcel = Misc.CreateTheObject("Excel.Application", "localhost")
@@ -222,8 +223,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                     If Not objExcel Is Nothing Then
                         Call ReplaceCodesInExcel(objOffice, objExcel, matchcol, tableuc, recorduc)
                     End If
-                ElseIf tempShape.ClassType = "Excel.Sheet.85" Then
-                    tempShape.ActivateAs("Excel.Sheet.85")
+                ElseIf tempShape.ClassType = "Excel.Sheet.12" Then
+                    tempShape.ActivateAs("Excel.Sheet.12")
                     tempShape.Activate()
                     objExcel = tempShape.object
                     objExcel.Activate()
@@ -258,7 +259,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         ' Floating shapes and inline shapes are separate 1-based collections, so both are walked,
         ' each with its count read once before the loop.
         count = objDoc.shapes.count
-        For i = 1 To count
+        For i = count To 1 Step -1
             Call ReplaceEmbeddedExcelInWord(objDoc.shapes(i), objOffice, objDoc, matchcol, tableuc, recorduc)
         Next i
         count = objDoc.inlineshapes.count
