@@ -102,6 +102,7 @@ Partial Public Class SRBLExcel
 
         'Create the Excel object
         Dim XL As Object = SRBusinessLogic.[Global].Functions.Misc.CreateTheObject("Excel.Application", "localhost")
+        Try
         XL.Workbooks.Open(pathtoexcelfile, , False)
 
         Dim r As Integer
@@ -380,7 +381,7 @@ skipthis2:
                                             ' sheet left the classification blank; other extra
                                             ' fields always apply.
                                             If Not (LCase(dtextrafields.Rows(c)("TalneVio Field") & "") = "property type") Or Val(prop.PropertyClassificationUC_FK & "") = 0 Then
-                                                ie.FillPropertyField(prop, maincontact, owningentity, collectivecontact, dtextrafields.Rows(c)("TalneVio Field") & "", dtextrafields.Rows(c)("Value") & "", userloginname, propertytypeblanksetting, paraminapp)
+                                                ie.FillPropertyField(prop, maincontact, owningentity, collectivecontact, dtextrafields.Rows(c)("TalneVio Field") & "", dtextrafields.Rows(c)("Value") & "", userloginname, IIf(LCase(dtextrafields.Rows(c)("TalneVio Field") & "") = "property type", propertytypeunmatchedsetting, quickaddsetting), paraminapp)
                                             End If
                                         End If
                                     Next
@@ -491,7 +492,7 @@ skipthis2:
                                     If prop.PropertyFinancial.PropertyFinancialsEffectiveGrossIncome = "" Then
                                         ' Blank financial fields are marked "CALCULATED". A given
                                         ' purchase price makes the cap rate calculated, and a
-                                        ' given loan amount makes LTV calculated.
+                                        ' given loan amount with a blank LTV makes LTV calculated.
                                         prop.PropertyFinancial.PropertyFinancialsEffectiveGrossIncome = "CALCULATED"
                                     End If
                                     If prop.PropertyFinancial.PropertyFinancialsTotalExpenses = "" Then
@@ -506,7 +507,7 @@ skipthis2:
 
                                     If prop.PropertyFinancial.PropertyFinancialsLoanAmount = "" Then
                                         prop.PropertyFinancial.PropertyFinancialsLoanAmount = "CALCULATED"
-                                    Else
+                                    ElseIf prop.PropertyFinancial.PropertyFinancialsLTV = "" Then
                                         prop.PropertyFinancial.PropertyFinancialsLTV = "CALCULATED"
                                     End If
 
@@ -613,7 +614,10 @@ skipthis2:
 
         End Select
 
+        Finally
         XL.Workbooks.Close()
+        XL.Quit()
+        End Try
         XL = Nothing
 
 
@@ -687,6 +691,7 @@ skipthis2:
 
         'Create the Excel object
         Dim XL As Object = SRBusinessLogic.[Global].Functions.Misc.CreateTheObject("Excel.Application", "localhost")
+        Try
         XL.Workbooks.Open(pathtoexcelfile, , False)
 
 
@@ -801,11 +806,11 @@ skipthis2:
 
 
                     'If it is money, convert from $43,305.00 to 43305
-                    strcompare = Replace(Replace(paramvalue, "$", ""), ",", "")
+                    strcompare = IIf(dt.Columns(targetfield).DataType.Name = "Int32" Or dt.Columns(targetfield).DataType.Name = "Decimal", Replace(Replace(paramvalue, "$", ""), ",", ""), paramvalue)
 
                     'If it is a number format it to only numbers and the decimal
                     If dt.Columns(targetfield).DataType.Name = "Int32" Then
-                        paramvalue = FenriLio.Functions.DataFormat.GetOnlyDigits(paramvalue)
+                        paramvalue = FenriLio.Functions.DataFormat.GetOnlyDigits(Split(paramvalue, ".")(0))
                     ElseIf dt.Columns(targetfield).DataType.Name = "Decimal" Then
                         paramvalue = FenriLio.Functions.DataFormat.GetOnlyNumbersAndDecimal(paramvalue)
                         'Just clear out errant dates
@@ -861,7 +866,10 @@ skipthis2:
         Next
 
 
+        Finally
         XL.Workbooks.Close()
+        XL.Quit()
+        End Try
         XL = Nothing
 
         ' Any logged change or skipped value makes this False, even when every row was added.

@@ -30,7 +30,8 @@ namespace Microsoft.Office.Interop.Excel
         public Worksheet ActiveSheet => ActiveWorkbook?.ActiveSheet;
         public Sheets Worksheets => ActiveWorkbook.Worksheets;
         public Range Range(object Cell1, object Cell2 = null) => ActiveSheet.Range(Cell1, Cell2);
-        public void Quit() => Workbooks.Close();
+        /// <summary>Ends Excel: its workbooks are let go unsaved and its window closes.</summary>
+        public void Quit() { Workbooks.Close(); visible = false; }
     }
 
     public class Workbooks
