@@ -84,7 +84,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblDSCR = 0 Then
                 strDSCR = ""
-            ElseIf Double.IsInfinity(dblDSCR) Then
+            ElseIf Double.IsInfinity(dblDSCR) Or Double.IsNaN(dblDSCR) Then
                 strDSCR = ""
             ElseIf InStr(CStr(dblDSCR), ".") <> 0 Then
                 strDSCR = Format(dblDSCR, "#,##0.00")
@@ -115,7 +115,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If Val(dblCapRate) = 0 Then
                 strCapRate = ""
-            ElseIf Double.IsInfinity(dblCapRate) Then
+            ElseIf Double.IsInfinity(dblCapRate) Or Double.IsNaN(dblCapRate) Then
                 strCapRate = ""
             ElseIf InStr(CStr(dblCapRate), ".") <> 0 Then
                 strCapRate = Format(dblCapRate, "#,##0.00")
@@ -231,7 +231,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblValuePrice = 0 Then
                 strValuePrice = ""
-            ElseIf Double.IsInfinity(dblValuePrice) Then
+            ElseIf Double.IsInfinity(dblValuePrice) Or Double.IsNaN(dblValuePrice) Then
                 strValuePrice = ""
             Else
                 strValuePrice = Format(dblValuePrice, "$#,##0")
@@ -261,7 +261,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If Val(dblPrice) = 0 Then
                 strPrice = ""
-            ElseIf Double.IsInfinity(dblPrice) Then
+            ElseIf Double.IsInfinity(dblPrice) Or Double.IsNaN(dblPrice) Then
                 strPrice = ""
             Else
                 strPrice = Format(dblPrice, "$#,##0")
@@ -293,7 +293,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblLTV = 0 Then
                 strLTV = ""
-            ElseIf Double.IsInfinity(dblLTV) Then
+            ElseIf Double.IsInfinity(dblLTV) Or Double.IsNaN(dblLTV) Then
                 strLTV = ""
             ElseIf InStr(CStr(dblLTV), ".") <> 0 Then
                 strLTV = Format(dblLTV, "#,##0.00")
@@ -390,7 +390,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblCashOnCash = 0 Then
                 strCashOnCash = ""
-            ElseIf Double.IsInfinity(dblCashOnCash) Then
+            ElseIf Double.IsInfinity(dblCashOnCash) Or Double.IsNaN(dblCashOnCash) Then
                 strCashOnCash = ""
             Else
                 strCashOnCash = Format(dblCashOnCash, "Percent")
@@ -437,7 +437,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblCashOnCash = 0 Then
                 strCashOnCash = ""
-            ElseIf Double.IsInfinity(dblCashOnCash) Then
+            ElseIf Double.IsInfinity(dblCashOnCash) Or Double.IsNaN(dblCashOnCash) Then
                 strCashOnCash = ""
             Else
                 strCashOnCash = Format(dblCashOnCash, "Percent")
@@ -494,7 +494,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblROI = 0 Then
                 strROI = ""
-            ElseIf Double.IsInfinity(dblROI) Then
+            ElseIf Double.IsInfinity(dblROI) Or Double.IsNaN(dblROI) Then
                 strROI = ""
             Else
                 strROI = Format(dblROI, "Percent")
@@ -626,7 +626,7 @@ Public Class SRBLFinancialCalculations
         Finally
             If dblPercent = 0 Then
                 strPercent = ""
-            ElseIf Double.IsInfinity(dblPercent) Then
+            ElseIf Double.IsInfinity(dblPercent) Or Double.IsNaN(dblPercent) Then
                 strPercent = ""
             Else
                 strPercent = Format(dblPercent, "Percent")
