@@ -258,7 +258,7 @@ Partial Public Class SRBLImportExportBase
                         ret = FormatNumber(Val(txt), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault) & "%"
                     End If
 
-                Case "noi after rr"
+                Case "roi noi after rr"
                     If Len(prop.PropertyFinancial.PropertyFinancialsROI_NOI) > 0 Then
                         ret = FormatNumber(prop.PropertyFinancial.PropertyFinancialsROI_NOI, 0, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
                     End If
