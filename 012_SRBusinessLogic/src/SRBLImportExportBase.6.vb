@@ -325,7 +325,7 @@ Partial Public Class SRBLImportExportBase
             Case "comments"
                 Return DealLeasingOffer.DealLeasingOfferComments
             Case "offer date"
-                Return DealLeasingOffer.DealLeasingOfferSqFeet
+                Return DealLeasingOffer.DealLeasingOfferDate
             Case "deposit required"
                 Return DealLeasingOffer.DealLeasingOfferDepositRequired
             Case "end date"
