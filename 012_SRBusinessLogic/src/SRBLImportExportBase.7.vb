@@ -313,6 +313,7 @@ Partial Public Class SRBLImportExportBase
     ''' </summary>
     Private Function CalculatePurchasePrice(ByRef prop As clsProperty) As String
         If prop.PropertyFinancial.PropertyFinancialsCapRate = "CALCULATED" Then
+            prop.PropertyFinancial.PropertyFinancialsCapRate = String.Empty
             prop.PropertyFinancial.PropertyFinancialsCapRate = CalculateCapRate(prop)
         End If
         Dim calcValue As String = SRBLFinancialCalculations.CalculateValuePrice(prop.PropertyFinancial.PropertyFinancialsCapRate, prop.PropertyFinancial.PropertyFinancialsNOIBeforeRR)
@@ -388,6 +389,7 @@ Partial Public Class SRBLImportExportBase
     ''' </summary>
     Private Function CalculateLoanAmount(ByRef prop As clsProperty) As String
         If prop.PropertyFinancial.PropertyFinancialsLTV = "CALCULATED" Then
+            prop.PropertyFinancial.PropertyFinancialsLTV = String.Empty
             prop.PropertyFinancial.PropertyFinancialsLTV = CalculateLTV(prop)
         End If
         If prop.PropertyFinancial.PropertyFinancialsPurchasePrice = "CALCULATED" Then
