@@ -144,7 +144,7 @@ Partial Public Class SRBLImportExportBase
             ' handled as a location, so it never reaches this branch.
             If Left(srfieldname, 2) = "**" Then
                 srfieldname = Right(srfieldname, Len(srfieldname) - 2)
-                retval = FillCustomAttributeValue(eTables.eContactTable, contact.CustomAttributeCollection, srfieldname, value)
+                FillCustomAttributeValue(eTables.eContactTable, contact.CustomAttributeCollection, srfieldname, value)
             Else
                 Select Case srfieldname
                     Case "company name"

@@ -95,7 +95,7 @@ Partial Public Class SRBLImportExportBase
             customattributecol.Add(cattrdata)
         End If
 
-        FillCustomAttributeValue = True
+        FillCustomAttributeValue = Not fillerr
 
     End Function
 
@@ -135,9 +135,9 @@ Partial Public Class SRBLImportExportBase
         'if customattr contains data then set the string + customattr to srfield name
         i = InStr(srfieldname, "**")
         ' The part from "**" onward is cut off before splitting on "-", so hyphens inside a custom
-        ' attribute name are not treated as prefix separators. This only happens when "**" is not
-        ' the first character. For example, "contact 1 - **shoe-size" keeps "**shoe-size" whole.
-        If i > 1 Then
+        ' attribute name are not treated as prefix separators. This happens wherever "**" appears,
+        ' including the first character. For example, "contact 1 - **shoe-size" keeps "**shoe-size" whole.
+        If i > 0 Then
             customattr = Mid(srfieldname, i, Len(srfieldname) - i + 1)
             srfieldname = Mid(srfieldname, 1, i - 1)
         End If
@@ -228,7 +228,7 @@ Partial Public Class SRBLImportExportBase
 
         Else
             'reset customattr if necessary
-            If i > 1 Then
+            If i > 0 Then
                 srfieldname = srfieldname & customattr
             End If
             'not a contact field so do action tasks in else block
@@ -245,9 +245,9 @@ Partial Public Class SRBLImportExportBase
             'if I do not use the right then the names don't match
             srfieldname = Right(srfieldname, Len(srfieldname) - 2)
 
-            ' The result comes straight from FillCustomAttributeValue. Financial entry details are
-            ' not touched for custom attribute columns.
-            FillPropertyField = FillCustomAttributeValue(eTables.ePropertyTable, prop.CustomAttributeCollection, srfieldname, value)
+            ' A value the custom field refuses is reported in errmsg and the row goes on, as for the
+            ' other fields. Financial entry details are not touched for custom attribute columns.
+            If Not FillCustomAttributeValue(eTables.ePropertyTable, prop.CustomAttributeCollection, srfieldname, value) Then errmsg = "value does not fit the custom field"
             Exit Function
 
         End If
