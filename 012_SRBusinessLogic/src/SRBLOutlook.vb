@@ -54,7 +54,7 @@ Public Class SRBLOutlook
         Else
             olMail.Display()
         End If
-        Exit Function
+        Return True
 L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
         olMail2.To = emailaddress
         If modal = True Then
@@ -62,7 +62,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
         Else
             olMail2.Display()
         End If
-        Exit Function
+        Return True
     End Function
 
     'Exports Contacts from TalneVio to Outlook.
@@ -154,6 +154,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
 
         Dim counter As Integer = 1
         For counter = 1 To olFolder.Folders.Count
+            If CancelProcess = True Then Exit For
             AddContactsInOutlookFolder(dt, olFolder.Folders(counter))
         Next
 
@@ -237,6 +238,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
         If dt Is Nothing Then
             ProcessFolderImport(userloginname, olFolder)
             For counter = 1 To olFolder.Folders.Count
+                If CancelProcess = True Then Exit For
                 Dim objOutlookContact As Outlook.MAPIFolder = olFolder.Folders.Item(counter)
                 ProcessFolderImport(userloginname, objOutlookContact)
             Next
@@ -780,12 +782,22 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
 
         Dim folder As Outlook.MAPIFolder
         Dim contactsfolder As Outlook.MAPIFolder = namespacemapi.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts)
-        Dim cat As Object = CObj(contactsfolder).Categories
+        folder = contactsfolder
+        Dim cat As Object = CObj(namespacemapi).Categories
         For Each val As Object In cat
-            MsgBox(val)
+            MsgBox(val.Name)
         Next
         Dim dt As New DataTable
         dt.Columns.Add("CategoryName")
+        dt.Columns.Add("Import?", GetType(Boolean))
+        dt.Columns.Add("File As")
+        dt.Columns.Add("First Name")
+        dt.Columns.Add("Last Name")
+        dt.Columns.Add("Title")
+        dt.Columns.Add("Company")
+        dt.Columns.Add("Hidden_TalneVioID")
+        dt.Columns.Add("Hidden_OutlookID")
+        dt.Columns.Add("Folder")
         Dim contactcnt As Integer
 
         AddContactsInOutlookFolder(dt, folder)
