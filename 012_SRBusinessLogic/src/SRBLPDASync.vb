@@ -27,7 +27,7 @@ Public Class SRBLPDASync
     End Function
 
     Public Function DeletePDAMap(ByVal PDAUserUC As Integer, Optional ByVal ResetType As Boolean = False) As Boolean
-        Call objPDASync.DeletePDAMap(PDAUserUC, ResetType)
+        Return objPDASync.DeletePDAMap(PDAUserUC, ResetType)
     End Function
 
     Public Function SaveInstallerStatus(ByVal PDAUserUC As Integer)
