@@ -119,6 +119,10 @@ Public Class SRBLProperty
         Dim dt As New DataTable
         Dim where As String
 
+        If prop.PropertyFileAsName = "" Then
+            Return 0
+        End If
+
         If Val(prop.PropertyUC) <> 0 Then
             where &= IIf(where = "", "", " AND ") & "PropertyUC<>" & prop.PropertyUC
         End If
