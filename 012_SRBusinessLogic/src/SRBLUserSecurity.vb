@@ -542,6 +542,7 @@ Public Class SRBLUserSecurity
                     objUserSecurity.AddBossAndAssistant(BossID, CStr(dtAssistants.Rows(ctr).Item("HiddenUC")))
                 End If
             Next
+            Return True
         Catch excep As System.Exception
             Throw New System.Exception(excep.Message, excep.InnerException)
         End Try
@@ -557,6 +558,7 @@ Public Class SRBLUserSecurity
                     objUserSecurity.AddSupervisorAndUnderling(SupervisorID, CStr(dtUnderlings.Rows(ctr).Item("HiddenUC")))
                 End If
             Next
+            Return True
         Catch excep As System.Exception
             Throw New System.Exception(excep.Message, excep.InnerException)
         End Try
