@@ -77,5 +77,6 @@ Public Class SRBLLeadAssignmentLog
     End Sub
     Public Function AddLogEntry(ByVal myLeadAssignmentLog As clsLeadAssignmentLog) As Integer
         objLeads.AddLeadAssignmentLogEntry(myLeadAssignmentLog)
+        Return myLeadAssignmentLog.LeadAssignmentLogUC
     End Function
 End Class
