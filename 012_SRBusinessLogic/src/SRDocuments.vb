@@ -69,7 +69,7 @@ Public Class SRBLToDos
         ' Arguments:	ByVal todo As ZallaLix.clsToDos
         ' Returns:	Boolean
         '-------------------------------------------------------------------------------
-            objTodo.SaveToDo(todo, SaveRelated)
+        Return objTodo.SaveToDo(todo, SaveRelated)
     End Function
     Public Function UpdateTodo(ByVal todo As clsToDos, Optional ByVal SaveRelated As Boolean = False) As Boolean
         '-------------------------------------------------------------------------------
@@ -78,7 +78,7 @@ Public Class SRBLToDos
         ' Arguments:	ByVal todo As ZallaLix.clsToDos
         ' Returns:	Boolean
         '-------------------------------------------------------------------------------
-        objTodo.UpdateToDo(todo, SaveRelated)
+        Return objTodo.UpdateToDo(todo, SaveRelated)
 
 
     End Function
@@ -86,7 +86,7 @@ Public Class SRBLToDos
    
     Public Function DeleteToDo(ByVal todoItemUC As Integer, ByVal UserID As String) As Boolean
 
-        objTodo.DeleteToDo(todoItemUC, UserID)
+        Return objTodo.DeleteToDo(todoItemUC, UserID)
 
     End Function
 
