@@ -26,17 +26,18 @@ Public Class SRCCrypto
     Public Function Encrypt(ByVal strToEncrypt As String) As String
         Try
             Dim bytOriginal As Byte()
-            Dim crsEncrypt As CryptoStream
             Dim msEncrypt As MemoryStream
-            Dim desEnc As New TripleDESCryptoServiceProvider
+            Using desEnc As New TripleDESCryptoServiceProvider
 
             bytOriginal = System.Text.Encoding.UTF8.GetBytes(strToEncrypt)
             msEncrypt = New MemoryStream() ' We just need somewhere to stream the secret message to
-            crsEncrypt = New CryptoStream(msEncrypt, desEnc.CreateEncryptor(bytKey, bytIV), CryptoStreamMode.Write) 'write the bytes....
+            Using encTransform As ICryptoTransform = desEnc.CreateEncryptor(bytKey, bytIV), crsEncrypt As New CryptoStream(msEncrypt, encTransform, CryptoStreamMode.Write) 'write the bytes....
             crsEncrypt.Write(bytOriginal, 0, bytOriginal.Length)
             crsEncrypt.FlushFinalBlock()
 
             Return Convert.ToBase64String(msEncrypt.ToArray)
+            End Using
+            End Using
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         End Try
@@ -47,9 +48,8 @@ Public Class SRCCrypto
     Public Function Decrypt(ByVal strToDecrypt As String) As String
         Try
             Dim bytOriginal As Byte()
-            Dim crsEncrypt As CryptoStream
             Dim msEncrypt As MemoryStream
-            Dim desDec As New TripleDESCryptoServiceProvider
+            Using desDec As New TripleDESCryptoServiceProvider
 
             Try
                 bytOriginal = Convert.FromBase64String(strToDecrypt) ' throw format exception if we can't convert the secret message from base 64
@@ -58,11 +58,13 @@ Public Class SRCCrypto
             End Try
 
             msEncrypt = New MemoryStream() ' Don't need a message to stream, just a place to write the original plain text...
-            crsEncrypt = New CryptoStream(msEncrypt, desDec.CreateDecryptor(bytKey, bytIV), CryptoStreamMode.Write)
+            Using decTransform As ICryptoTransform = desDec.CreateDecryptor(bytKey, bytIV), crsEncrypt As New CryptoStream(msEncrypt, decTransform, CryptoStreamMode.Write)
             crsEncrypt.Write(bytOriginal, 0, bytOriginal.Length)
             crsEncrypt.FlushFinalBlock()
             ' Return the stream as a UTF-8 string.
             Return System.Text.Encoding.UTF8.GetString(msEncrypt.ToArray)
+            End Using
+            End Using
         Catch ex As System.Security.Cryptography.CryptographicException
             ' encryption exceptions.
             Throw New System.Security.Cryptography.CryptographicException(ex.Message, ex.InnerException)
