@@ -84,6 +84,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
     End Function
@@ -133,6 +134,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
     End Function
@@ -250,12 +252,13 @@ Public Class SRCRegEdit
             End If
 
         Catch ex As System.Security.SecurityException
-            Throw New System.Security.SecurityException()
+            Throw
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
     End Function
@@ -313,6 +316,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
     End Function
