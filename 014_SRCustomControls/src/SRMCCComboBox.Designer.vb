@@ -2,7 +2,7 @@ Partial Class SRMCCComboBox
     Inherits Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
     'UserControl overrides dispose to clean up the component list.
-    Protected Sub Dispose(ByVal disposing As Boolean)
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
