@@ -131,8 +131,8 @@ Public Class SRMCCComboBox
         Dim bValue As String
 
         For row = 0 To DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).RowCount - 1
-            If DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells(column).Value = value Then
-                bValue = DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells("Value").Value
+            If Not IsDBNull(DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells(column).Value) AndAlso DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells(column).Value = value Then
+                bValue = If(IsDBNull(DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells("Value").Value), Nothing, DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells("Value").Value)
             End If
         Next
 
