@@ -2,7 +2,7 @@ Partial Class SRUIComboBox
     Inherits Janus.Windows.EditControls.UIComboBox
 
     'UserControl overrides dispose to clean up the component list.
-    Protected Overloads Sub Dispose(ByVal disposing As Boolean)
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
