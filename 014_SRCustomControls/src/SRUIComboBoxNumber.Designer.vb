@@ -1,7 +1,7 @@
 Partial Class SRUIComboBoxNumber
     Inherits Janus.Windows.EditControls.UIComboBox
 
-    Protected Overloads Sub Dispose(ByVal disposing As Boolean)
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
