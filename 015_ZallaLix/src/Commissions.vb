@@ -171,6 +171,7 @@ Public Class SYSATRACommissions
         InitializeCommand()
         AddParameter("@CommissionUC", SqlDbType.Int, 4, CommissionUC)
         ExecuteStoredProcedure()
+        Return True
     End Function
 
     Public Function IsUserSplitOnCommission(ByVal CurrentUserContactUC As Integer, ByVal TableUC_FK As Integer, ByVal RecordUC_FK As Integer) As Boolean
