@@ -457,7 +457,7 @@ Public Class SRDAABookProfile
 			End If
 		Next
 
-		Return Nothing
+		Return True
 	End Function
 
 	''' <summary>
