@@ -167,6 +167,7 @@ Public Class SYSATRAAddIncome
                 SaveAddIncome(AddInc)
             End If
         Next
+        SaveAddIncomeCollection = True
     End Function
 
     ''' <summary>
