@@ -272,6 +272,7 @@ Public Class SYSATRAAddressBookActionPlan
             End If
         Next
 
+        SaveABookActionPlanCollection = True
     End Function
 
     ''' <summary>
