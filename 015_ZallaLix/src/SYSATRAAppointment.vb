@@ -561,7 +561,7 @@ Public Class SYSATRAAppointment
 
         ExecuteStoredProcedure()
 
-        blnSuccess = False
+        blnSuccess = True
 
         Return blnSuccess
 
