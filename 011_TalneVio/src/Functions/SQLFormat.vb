@@ -174,7 +174,7 @@ Public Class SQLFormat
                                 expression = expression & IIf(expression = "", "", ",") & Val(parms(x))
                             End If
                         Next
-                        expression = "'" & Replace(expression, ",", "','") & "'"
+                        If expression <> "" Then expression = "'" & Replace(expression, ",", "','") & "'"
 
                 End Select
 
