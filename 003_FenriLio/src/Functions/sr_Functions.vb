@@ -157,8 +157,13 @@ Public Class SQLFormat
                         expression = ""
                     End If
                 ElseIf datatype = eDataType.eNumber Then
-                    ' Val reads only leading digits, so "12abc" gives field=12.
-                    expression = fieldname & "=" & Val(expression)
+                    ' Val reads only leading digits, so "12abc" gives field=12. Text with no
+                    ' number in front adds no clause.
+                    If IsNumeric(expression) Or Val(expression) <> 0 Then
+                        expression = fieldname & "=" & Val(expression)
+                    Else
+                        expression = ""
+                    End If
                 ElseIf datatype = eDataType.eText Then
                     Select Case textmatchtype
                         Case eTextMatchType.Exact
@@ -175,6 +180,8 @@ Public Class SQLFormat
                     Else
                         expression = fieldname & " LIKE " & expression
                     End If
+                Else
+                    expression = ""
                 End If
             End If
             If expression = "" Then
