@@ -46,6 +46,7 @@ Public Class SYSATRAConfigFunctions
 
         'load config document for current assembly
         cfgDoc = loadConfigDocument()
+        If cfgDoc Is Nothing Then Throw New InvalidOperationException("Config file could not be loaded.")
 
         '//retrieve appSettings node
         Dim node As XmlNode = cfgDoc.SelectSingleNode("//appSettings")
@@ -110,7 +111,7 @@ Public Class SYSATRAConfigFunctions
     End Function
 
     ''' <summary>
-    ''' Returns "NOTFOUND" when the file has no appSettings section.
+    ''' Returns "NOTFOUND" when the file, its appSettings section or the key is missing.
     ''' </summary>
     Public Shared Function ReadSRConfigSetting(ByVal key As String) As String
 
@@ -118,6 +119,7 @@ Public Class SYSATRAConfigFunctions
 
         'load config document for current assembly
         cfgDoc = loadConfigDocument()
+        If cfgDoc Is Nothing Then Return "NOTFOUND"
 
         '//retrieve appSettings node
         Dim appSettingsNode As XmlNode = cfgDoc.SelectSingleNode("//appSettings")
@@ -127,6 +129,7 @@ Public Class SYSATRAConfigFunctions
         End If
         'select the 'add' element that contains the key
         Dim elem As XmlElement = appSettingsNode.SelectSingleNode(String.Format("//add[@key='{0}']", key))
+        If elem Is Nothing Then Return "NOTFOUND"
 
         Dim strConnect As String = elem.GetAttribute("value")
         Return strConnect

@@ -92,6 +92,7 @@ Public Class ConfigFunctions
        Public Shared Function ReadSRConfigSetting(ByVal key As String) As String
            Try
                Dim xmlDoc As XmlDocument = loadConfigDocument()
+               If xmlDoc Is Nothing Then Exit Function
 
                Dim node As XmlNode = xmlDoc.SelectSingleNode("//appSettings")
 
@@ -100,7 +101,7 @@ Public Class ConfigFunctions
                    Dim elem As XmlElement = CType(node.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
 
                    ' get the value attribute
-                   ReadSRConfigSetting = elem.GetAttribute("value")
+                   If Not (elem Is Nothing) Then ReadSRConfigSetting = elem.GetAttribute("value")
                End If
            Catch e As Exception
                ' handle any exceptions here

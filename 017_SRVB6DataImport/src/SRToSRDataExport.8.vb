@@ -257,9 +257,9 @@ Public Class Config
 
         If nodes Is Nothing Then Return "NOTFOUND"
         Try
-            ' When no add element has the key, node is Nothing and GetAttribute raises, so a
-            ' missing key throws instead of returning a sentinel.
+            ' When no add element has the key, "NOTFOUND" is returned, as for a missing section.
             Dim node As Xml.XmlElement = CType(nodes.SelectSingleNode(String.Format("//add[@key='{0}']", key)), Xml.XmlElement)
+            If node Is Nothing Then Return "NOTFOUND"
             ret = node.GetAttribute("value")
             Return ret
         Catch
