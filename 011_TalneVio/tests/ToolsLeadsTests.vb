@@ -139,4 +139,22 @@ Public Class ToolsLeadsTests
         Assert.Equal("1 0", TalneVio.Global.Functions.Data.GetDataFromSql("SELECT CAST(LeadAssignmentStatusUC_FK AS varchar(9)) + ' ' + CAST(LeadResponseStatusUC_FK AS varchar(9)) FROM tblLeads WHERE LeadUC = " & uc))
     End Sub
 
+    ' Tools > Assign Leads with teams on but not filtering by team: Get Count counts the batch's leads as with
+    ' teams off (the lead query was left empty).
+    <Fact>
+    Public Sub AssignLeadsWithTeamsNotFilteringCountsTheBatchsLeads()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim batch As Integer
+        NewLeads(userID, batch)
+        ContactsFolderTests.ContactsFolder()
+        Dim teams As ZallaLix.clsAdmin.clsTeamSettings = ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings
+        Dim was() As String = {teams.EnableTeams, teams.FilterByTeams}
+        teams.EnableTeams = "True" : teams.FilterByTeams = "False"
+        Try
+            Assert.Equal("There are 2 leads in the system that meet your criteria.", AssignLeads(userID, batch, "optNeverAssign")(0))
+        Finally
+            teams.EnableTeams = was(0) : teams.FilterByTeams = was(1)
+        End Try
+    End Sub
+
 End Class
