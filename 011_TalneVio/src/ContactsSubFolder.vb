@@ -102,7 +102,7 @@ Public Class ContactsSubFolder
 
 		TalneVioApp.MainForm.UpdateProgressBar(15)
 		' Re-attaches the SelectionChanged handler to the grid of the current view.
-		Me.ContactsGridex = CType(mContentViewControl, ContactsGridEXView).GridEX
+		If Not mContentViewControl Is Nothing Then Me.ContactsGridex = CType(mContentViewControl, ContactsGridEXView).GridEX
 		Me.ContactsPreviewCode = CType(Me.PreviewControl, ContactDataControl).txtHoldUniqueCode
 
 		If hideProgress Then TalneVioApp.MainForm.HideProgressBar()

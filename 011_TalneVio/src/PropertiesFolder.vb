@@ -108,7 +108,7 @@ Public Class PropertiesFolder
         TalneVioApp.MainForm.UpdateProgressBar(15)
         ' Assigning the WithEvents field attaches the SelectionChanged handler to the current
         ' grid. It has to run after the view is created or refreshed.
-        Me.PropertiesGridex = CType(mContentViewControl, PropertiesGridEXView).GridEX
+        If Not mContentViewControl Is Nothing Then Me.PropertiesGridex = CType(mContentViewControl, PropertiesGridEXView).GridEX
 
         If bHideProgressBar Then TalneVioApp.MainForm.HideProgressBar()
 
