@@ -397,7 +397,7 @@ Partial Public Class FullCalculatorView
 
 #Region " ROI MonthlyPI-AnnualPI Logic "
     Private Sub txtROIMonthlyPI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If GetActiveControl(Me) Is txtROIAnnualPI = False And Val(txtROIMonthlyPI.Value & "") = 0 = False And Val(txtROIAnnualPI.Value & "") = 0 = True Then
+        If GetActiveControl(Me) Is txtROIAnnualPI = False And Val(txtROIMonthlyPI.Value & "") = 0 = False Then
             Dim strValue As String
 
             strValue = SRBLFinancialCalculations.CalculateAnnualPandI(CStr(txtROIMonthlyPI.Value))
