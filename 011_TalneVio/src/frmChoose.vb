@@ -234,7 +234,7 @@ Public Class frmChoose
         If cmdAddOrRemove.Text = "->" Then
             cmdAdd_Click(sender, e)
             cmdAddOrRemove.Text = "<-"
-        Else
+        ElseIf Not DisableRemoveButtons Then
             cmdRemove_Click(sender, e)
             cmdAddOrRemove.Text = "->"
         End If

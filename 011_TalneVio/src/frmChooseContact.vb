@@ -435,7 +435,7 @@ Public Class frmChooseContact
         If cmdAddOrRemove.Text = "->" Then
             cmdAdd_Click(sender, e)
             cmdAddOrRemove.Text = "<-"
-        Else
+        ElseIf Not DisableRemoveButtons Then
             cmdRemove_Click(sender, e)
             cmdAddOrRemove.Text = "->"
         End If
