@@ -198,10 +198,9 @@ Public Class AddIncomeForm
                 Case MsgBoxResult.Yes
                     Dim gxrSelectedRow As GridEXRow = GetSelectedRow(gexAddIncome, False)
 
-                    ' This indexes the table by the grid row's position, so grid order must match
-                    ' table row order. Delete marks the row rather than removing it, and Refetch
-                    ' drops it from view.
-                    AddIncomecoldatatable.Rows(gxrSelectedRow.RowIndex).Delete()
+                    ' The grid row's bound data row is deleted, whatever its position in the table.
+                    ' Delete marks the row rather than removing it, and Refetch drops it from view.
+                    DirectCast(gxrSelectedRow.DataRow, DataRowView).Row.Delete()
                     'refresh the grid
                     gexAddIncome.Refetch()
 

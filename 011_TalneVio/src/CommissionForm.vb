@@ -1696,15 +1696,14 @@ Public Class CommissionForm
         If response <> MsgBoxResult.Yes Then Exit Sub
 
         Dim rowin As Janus.Windows.GridEX.GridEXRow
-        ' The grid row index is used as the DataTable position, so this relies on the grid showing
-        ' the table rows in their stored order.
+        ' The grid row's bound data row is deleted, whatever its position in the table.
         rowin = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(gx, False)
 
         If gx.Name = "gxThirdPartySplits" Then
-            ThirdPartySplitsDataTable.Rows(rowin.RowIndex).Delete()
+            DirectCast(rowin.DataRow, DataRowView).Row.Delete()
 
         ElseIf gx.Name = "gxInternalSplits" Then
-            InternalSplitsDataTable.Rows(rowin.RowIndex).Delete()
+            DirectCast(rowin.DataRow, DataRowView).Row.Delete()
 
         End If
         ' Refetch redraws the grid, and ValidateGridex recomputes the totals without the deleted

@@ -357,7 +357,7 @@ Partial Public Class PropertyDealSearchForm
     Private Sub cmdRemoveDeal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRemoveDeal.Click
         If gexResults.SelectedItems.Count = 0 Then Exit Sub
         Dim row As Janus.Windows.GridEX.GridEXRow = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(gexResults, False)
-        CType(gexResults.DataSource, DataTable).Rows(row.RowIndex).Delete()
+        CType(row.DataRow, DataRowView).Row.Delete()
         CType(gexResults.DataSource, DataTable).AcceptChanges()
         gexResults.Refetch()
         lblCount.Text = gexResults.RecordCount & " Record(s) [User - Customized]"

@@ -383,7 +383,7 @@ Public Class PropertyList
             Dim dealtype As FenriLio.Enums.eDealTypes = CInt(Val(TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexResults, "Hidden_DealType", True, True) & ""))
             ' The row leaves this list only after the database call reports success.
             If db.UnArchiveDeal(dealuc, dealtype) = True Then
-                CType(gexResults.DataSource, DataTable).Rows(row.RowIndex).Delete()
+                CType(row.DataRow, DataRowView).Row.Delete()
 
                 CType(gexResults.DataSource, DataTable).AcceptChanges()
                 gexResults.Refetch()
