@@ -231,4 +231,19 @@ Public Class FolderJobsTests
         CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
+    ' A monthly payment changed after the annual one holds a value: the annual payment and the net cash return follow
+    ' it (75,760 NOI less 12 x 5,000 gives 15,760).
+    <Fact>
+    Public Sub CashOnCashFollowsAChangedMonthlyPayment()
+        WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        main.CurrentFolder = TalneVioApp.RootFolder.CalculatorFolder.Folders.Cast(Of ApplicationFolder).First(Function(f) f.FolderName = "Cash on Cash Calculator")
+        Dim view As CalculatorView = main.CurrentContentView
+        For Each typed As String() In {({"txtROINOI", "75760"}), ({"txtROIMonthlyPI", "4000"}), ({"txtROIMonthlyPI", "5000"})}
+            CType(EventHandlerTests.Member(view, typed(0)), Control).Text = typed(1)
+        Next
+        Assert.Equal({60000D, 15760D}, {"txtROIAnnualPI", "txtROINetCashReturnYear1"}.Select(Function(n) CDec(EventHandlerTests.Member(view, n).Value)))
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+    End Sub
+
 End Class
