@@ -33,8 +33,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         Dim returnval As Boolean = True
         Dim objOLE As Object
         Dim objExcel, objExcelInline As Object
-        If (objShp.Type = eOfficeEnums.wdFindContinue Or objShp.Type = eOfficeEnums.wdInlineShapeLinkedOLEObject) Or _
-            (objShp.Type = eOfficeEnums.msoEmbeddedOLEObject Or objShp.Type = eOfficeEnums.msoLinkedOLEObject) Then
+        If (TypeName(objShp) = "InlineShape" And (objShp.Type = eOfficeEnums.wdFindContinue Or objShp.Type = eOfficeEnums.wdInlineShapeLinkedOLEObject)) Or _
+            (TypeName(objShp) <> "InlineShape" And (objShp.Type = eOfficeEnums.msoEmbeddedOLEObject Or objShp.Type = eOfficeEnums.msoLinkedOLEObject)) Then
             objExcel = CreateTheObject("Excel.Application", "localhost")
 
             ' activate the embeded OLE object 
@@ -55,10 +55,10 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         returnval = AddtoMatchCollectionFromExcel(objOffice, objExcel, matchcol, tableuc, recorduc)
                     End If
 
-                ElseIf objOLE.ClassType = "Excel.Sheet.85" Then
+                ElseIf objOLE.ClassType = "Excel.Sheet.12" Then
 
 
-                    objOLE.ActivateAs("Excel.Sheet.85")
+                    objOLE.ActivateAs("Excel.Sheet.12")
                     objOLE.Activate()
                     objExcel = objOLE.object
                     objExcel.Activate()
@@ -107,7 +107,7 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         ' Shapes are indexed from 1, and the count is read once before the loop. Only the result
         ' for the last shape is returned.
         intcount = objDoc.shapes.count
-        For x = 1 To intcount
+        For x = intcount To 1 Step -1
             returnval = AddToMatchCollectionEmbeddedExcelInWord(objDoc.shapes(x), objOffice, objDoc, matchcol, tableuc, recorduc)
         Next
 
