@@ -65,5 +65,7 @@ Public Class DatabaseFunctionsTests
         Assert.Equal(CLng(storedUC), bl.GetABookDuplicate(caller))
         caller.PhoneHome = "918." & digits
         Assert.Equal(0L, bl.GetABookDuplicate(caller))
+        ' A contact with no name, phone or e-mail to compare is nobody's duplicate.
+        Assert.Equal(0L, bl.GetABookDuplicate(New ZallaLix.clsAddressBookIndividual))
     End Sub
 End Class
