@@ -29,4 +29,26 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Assert.Equal("Dear Nora Quill," & vbCrLf & "Sincerely", File.ReadAllText(dir & "\Letters\Letter" & contactUC & ".doc"))
         Assert.Equal(1L, creation.NumCopiesOfCreatedTemplateOnRecord(CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable, contactUC))
     End Sub
+
+    ' One merged document for two contacts: each record's letter follows the last in the one saved file.
+    <Fact>
+    Public Sub MergedLettersForTwoContactsAreSavedInOneDocument()
+        SRBLCommissionsTests.UseStandIn()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(dir & "\Merge.dot", "Dear <</first name/>>,")
+        Dim ucs As String = ""
+        For Each first As String In {"Ada", "Ben"}
+            ucs &= IIf(ucs = "", "", ",") & (New SRBLAddressBook).SaveContactInfo("", New ZallaLix.clsAddressBookIndividual With {.FirstName = first, .LastName = "Merge", .FileAs = "Merge, " & first})
+        Next
+        Dim template As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplatePath = "Merge.dot", .DocTemplateDescription = "Merge",
+            .DocTemplateTableUC_FK = CStr(FenriLio.Enums.eTables.eContactTable), .DocTemplateIsCreatable = "True", .DocTemplateCreateUseCodes = "True",
+            .DocTemplateCreateDirectory = "Merged", .DocTemplateCreateFileName = "Merge.doc", .DocTemplateCreateDescription = "Merge",
+            .DocTemplateCreateAllowMoreThanOneCopy = "True", .DocTemplateCreateMergedLabelDocument = "False"}
+        Assert.True((New SRBLDocTemplate).SaveDocTemplate(template))
+
+        Assert.True((New SRBLDocumentFromTemplateCreation).NewDocumentFromTemplate("agent", dir, dir, CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable,
+            ucs, "Merged letters", True, True, False))
+        Assert.Equal("Dear Ada," & vbFormFeed & "Dear Ben,", File.ReadAllText(dir & "\Merged\Merge-BATCH.doc"))
+    End Sub
 End Class
