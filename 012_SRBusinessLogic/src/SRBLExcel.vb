@@ -172,6 +172,7 @@ Partial Public Class SRBLExcel
         Dim nr As DataRow
         Dim copydt As DataTable
         XL = SRBusinessLogic.[Global].Functions.Misc.CreateTheObject("Excel.Application", "localhost")
+        Try
         XL.Workbooks.Open(PathToExcelFile, , True)
 
         c = 1
@@ -191,7 +192,10 @@ Partial Public Class SRBLExcel
             If r = 5 Then Exit For
         Next
 
+        Finally
         XL.Workbooks.Close()
+        XL.Quit()
+        End Try
         XL = Nothing
 
         Return copydt
