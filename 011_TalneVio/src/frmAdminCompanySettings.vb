@@ -61,7 +61,7 @@ Public Class frmAdminCompanySettings
         ZallaLix.Global.PublicVariables.AdminSettings = businessAdmin.GetAdminSettings()
 
 
-        cmdSave.Enabled = False
+        If success Then cmdSave.Enabled = False
 
         Return success
 

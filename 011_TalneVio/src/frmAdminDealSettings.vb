@@ -57,7 +57,7 @@ Public Class frmAdminDealSettings
         End With
         SaveSettings = ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.SaveSettingsToDb
         If Not SaveSettings Then ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.FileNumberType = previousFileNumberType
-        Me.cmdSave.Enabled = False
+        If SaveSettings Then Me.cmdSave.Enabled = False
     End Function
 
     ''' <summary>
