@@ -246,4 +246,25 @@ Public Class FolderJobsTests
         CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
+    ' A to-do whose save fails (no priority chosen) stays open with its edits; saved once a priority is chosen, it
+    ' holds the new item's code.
+    <Fact>
+    Public Sub AToDoWhoseSaveFailsStaysOpenAndOnceSavedHoldsItsCode()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        main.CurrentFolder = TalneVioApp.RootFolder.ToDoFolder
+        Dim subject As String = "Renew the permit " & userID
+        ContactsFolderTests.Command(main, "&New").PerformClick()
+        Dim f As ToDoForm = Application.OpenForms.OfType(Of ToDoForm)().Single()
+        EventHandlerTests.Member(f, "txtSubject").Text = subject
+        CType(EventHandlerTests.Member(f, "cboPriorities"), SRCustomControls.SRUIComboBox).SelectedIndex = -1
+        EventHandlerTests.WithWarningsClosed(Sub() SaveAndClose(f))
+        Assert.False(f.IsDisposed)
+        Assert.Equal(subject, EventHandlerTests.Member(f, "txtSubject").Text)
+        CType(EventHandlerTests.Member(f, "cboPriorities"), SRCustomControls.SRUIComboBox).SelectedIndex = 0
+        SaveAndClose(f)
+        Assert.Equal(CInt(ContactsFolderTests.Rows(main).Single(Function(r) r.Cells("Subject").Text = subject).Cells("ToDoItemUC").Value), f.UniqueCode)
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+    End Sub
+
 End Class
