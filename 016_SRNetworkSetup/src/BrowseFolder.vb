@@ -39,7 +39,7 @@ Public Class BrowseFolder
 
             If Len(Me.txtNetworkLocation.Text) > 0 Then
                 Try
-                    fbd.SelectedPath = Replace(Me.txtNetworkLocation.Text, "\", "\\")
+                    fbd.SelectedPath = Me.txtNetworkLocation.Text
                 Catch exc As Exception
 
                 End Try
