@@ -275,7 +275,7 @@ Public Class Config
             getfilepath = filepath
         Else
             ' This bin test is case-sensitive, unlike the file-name test above.
-            If InStr(filepath, "bin") = 0 Then
+            If InStr(Replace(filepath, "/", "\") & "\", "\bin\") = 0 Then
                 If Right(filepath, 1) = "\" Or Right(filepath, 1) = "/" Then
                     filepath = filepath & "bin\"
                 Else

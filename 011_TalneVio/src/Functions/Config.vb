@@ -184,7 +184,7 @@ Public Class Config
     Private Shared Function getConfigFilePath() As String
         If InStr(LCase(m_ConfigFilePath), "srconfig.xml") <> 0 Then Return m_ConfigFilePath
         'MAKE SURE WE ARENT IN A BIN DIR:
-        If InStr(m_ConfigFilePath, "bin") = 0 Then
+        If InStr(Replace(m_ConfigFilePath, "/", "\") & "\", "\bin\") = 0 Then
             If StrComp(Right(m_ConfigFilePath, 1), "\") = 0 Or StrComp(Right(m_ConfigFilePath, 1), "/") = 0 Then
                 m_ConfigFilePath = m_ConfigFilePath & "bin\"
             Else
