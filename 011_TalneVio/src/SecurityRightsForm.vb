@@ -64,6 +64,7 @@ Public Class SecurityRightsForm
         frmSecurityRights.tabSecurity.SelectedIndex = 1
 
         TalneVioApp.MainForm.DisplayDialogForm(frmSecurityRights)
+        frmSecurityRights.Dispose()
     End Sub
 
     ''' <summary>
@@ -79,6 +80,7 @@ Public Class SecurityRightsForm
         Me.tabSecurity.SelectedIndex = 0
 
         Me.ShowDialog()
+        Me.Dispose()
     End Sub
 
     ''' <summary>
@@ -791,9 +793,6 @@ Public Class SecurityRightsForm
 
     Private Sub SecurityRightsForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         TalneVioApp.MainForm.CloseDialogForm(Me)
-
-        Me.Close()
-        Me.Dispose()
     End Sub
 
     ''' <summary>

@@ -158,6 +158,7 @@ Public Class ToDoForm
         ' Only the modal path returns the code; otherwise the function returns 0.
         If showModally Then
             TalneVioApp.MainForm.DisplayDialogForm(Me)
+            Me.Dispose()
             Return UniqueCode
         Else
             Me.Show()
@@ -558,11 +559,9 @@ Public Class ToDoForm
             e.Cancel = True
         End If
 
-        ' IF HASN"T BEEN CANCELLED THEN DISPOSE AND CLOSE
+        ' IF HASN"T BEEN CANCELLED THEN TAKE IT OFF THE OPEN WINDOWS
         If Not e.Cancel Then
             TalneVioApp.MainForm.RemoveFromArray(mUniqueCode, Me)
-            Me.Dispose()
-            Me.Close()
         End If
     End Sub
 
