@@ -114,6 +114,7 @@ Public Class ContactsGridEXView
         If MainFormProgressBarAlreadyOn = False Then
             TalneVioApp.MainForm.ShowProgressBar(100)
         End If
+        Try
 
 
         'Grab the current selected view
@@ -141,9 +142,10 @@ Public Class ContactsGridEXView
                 .DataProvider = New TalneVioDataSet
                 TalneVioApp.MainForm.UpdateProgressBar(15)
                 ' This guard skips a second reload while one is in progress. The flag is
-                ' cleared only after the reading pane has been bound.
+                ' cleared when the reload ends.
                 If TalneVioApp.ab.ReloadingGridEx = False Then
                     TalneVioApp.ab.ReloadingGridEx = True
+                    Try
                     TalneVioApp.MainForm.UpdateProgressBar(15)
                     'Add to the new dataset the records we want to see in this current one
                     If TalneVioApp.AppSettings.ContactsAllMy = ClsAppSettings.eAllMy.All Then
@@ -164,7 +166,9 @@ Public Class ContactsGridEXView
                     'bind the reading pane object
                     TalneVioApp.MainForm.BindReadingPane()
 
+                    Finally
                     TalneVioApp.ab.ReloadingGridEx = False
+                    End Try
                 End If
 
             End With
@@ -172,9 +176,11 @@ Public Class ContactsGridEXView
         End If
 
 
+        Finally
         If MainFormProgressBarAlreadyOn = False Then
             TalneVioApp.MainForm.HideProgressBar()
         End If
+        End Try
     End Sub
 
     Public Overrides Sub GridEX_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridEX.SelectionChanged
