@@ -267,4 +267,27 @@ Public Class FolderJobsTests
         CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
     End Sub
 
+    ' The NOI calculator shows a loss (expenses above the income) as a negative NOI, and a figure typed into its open
+    ' effective gross income box marks the figures to save.
+    <Fact>
+    Public Sub NOICalculatorShowsALossAndMarksATypedIncomeToSave()
+        WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        main.CurrentFolder = TalneVioApp.RootFolder.CalculatorFolder.Folders.Cast(Of ApplicationFolder).First(Function(f) f.FolderName = "NOI Calculator")
+        Dim view As CalculatorView = main.CurrentContentView
+        Dim box = Function(name As String) CType(EventHandlerTests.Member(view, name), Control)
+        EventHandlerTests.Click(view, "cmdClear")
+        box("txtRentalIncome").Text = "10000"
+        box("txtOtherExpenses").Text = "15000"
+        Assert.Equal(-5000D, CDec(EventHandlerTests.Member(view, "txtNOIAfterRR").Value))
+        EventHandlerTests.Click(view, "cmdClear")
+        Dim mark As CheckBox = EventHandlerTests.Member(view, "chkPropertyFinancialMarkToSave")
+        mark.Checked = False
+        view.ActiveControl = box("txtEffectiveGrossIncome")
+        box("txtEffectiveGrossIncome").Text = "8000"
+        Assert.True(mark.Checked)
+        view.ActiveControl = Nothing
+        CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+    End Sub
+
 End Class

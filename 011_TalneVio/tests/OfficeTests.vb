@@ -77,4 +77,15 @@ Public Class OfficeTests
         Assert.True(bl.IsAppointmentSavedInOutlook(second.AppointmentsUC))
     End Sub
 
+    ' A query exported to Excel with a file name is saved in that file, and the export reports it done.
+    <Fact>
+    Public Sub QueryExportedToExcelWithAFileNameIsSavedThere()
+        WindowsOpenTests.LogIn()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N") & ".xls")
+        Assert.True(TalneVio.Global.MicrosoftOffice._Excel.ExportSqlToExcel("SELECT 'Main St' AS Street, 'Oak Ave' AS Other", file, False))
+        Dim preview As DataTable = (New SRBusinessLogic.SRBLExcel).GetXLDataPreviewDataTable(file)
+        Assert.Equal({"Street", "Other"}, preview.Rows(0).ItemArray)
+        Assert.Equal({"Main St", "Oak Ave"}, preview.Rows(1).ItemArray)
+    End Sub
+
 End Class
