@@ -369,6 +369,8 @@ Partial Public Class OutlookContactsForm
 
             importdt = GetDataTableCheckedRows(importdatatable, "Import?")
 
+            mode = eMode.eImporting
+
             If objOutlook.ImportFromOutlook(FenriLio.PublicVariables.CurrentUserID, importdt) = True Then
                 StandardInformation("Selected Outlook contacts have been imported to TalneVio!", "Success")
             End If
