@@ -339,7 +339,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
         End If
         If CustomSearch1.WhereClause <> "" Then
             ' Add custom where criteria
-            strPropertyWhere = AddToWhere(strPropertyWhere, CustomSearch1.WhereClause, eConjuctionOperator.AndOP)
+            strPropertyWhere = AddToWhere(IIf(strPropertyWhere = "", "", "(" & strPropertyWhere & ")"), CustomSearch1.WhereClause, eConjuctionOperator.AndOP)
         End If
 
         If tabDealCriteria.SelectedIndex > 0 Then
@@ -367,7 +367,7 @@ Partial Public Class PropertyDealSearchForm : Inherits SRCustomControls.SRForm
             End If
             If CustomSearch2.WhereClause <> "" Then
                 ' Add custom where criteria
-                strFinancingDealWhere = AddToWhere(strFinancingDealWhere, CustomSearch2.WhereClause, eConjuctionOperator.AndOP)
+                strFinancingDealWhere = AddToWhere(IIf(strFinancingDealWhere = "", "", "(" & strFinancingDealWhere & ")"), CustomSearch2.WhereClause, eConjuctionOperator.AndOP)
             End If
         End If
 
