@@ -246,4 +246,44 @@ Public Class PropertyDealTests
             f.Close()
         Next
     End Sub
+
+    ' Delete in a deal's processing schedule, which groups its steps by plan, removes the step the user picked and no
+    ' other one.
+    <Fact>
+    Public Sub DeleteInTheProcessingScheduleRemovesThePickedStep()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Schedule delete " & userID}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        MainWindowOn(Function(root) root.PropertiesFolder)
+        Dim window = Function() Application.OpenForms.OfType(Of PropertyForm)().Single()
+        Dim adding As New Queue(Of String)({"Due Diligence", "Appraisal Date"})
+        Dim left As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(ProcessingScheduleForm), Sub(f)
+                                                  Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexProcSchedule")
+                                                  If adding.Count > 0 Then
+                                                      PropertyDialogTests.TypeInto(list, list.GetRows().Length - 1, "Event", adding.Dequeue())
+                                                      EventHandlerTests.Click(f, "cmdSave")
+                                                  Else
+                                                      SelectRow(list, "Event", "Due Diligence")
+                                                      ContactsFolderTests.Answering(DialogResult.Yes, New List(Of String), Sub() EventHandlerTests.Click(f, "cmdDeleteProcSchedule"))
+                                                      left.AddRange(CType(f, ProcessingScheduleForm).ProcScheduleColDataTable.Select("", "", DataViewRowState.CurrentRows).Select(Function(r) CStr(r("Event"))))
+                                                      EventHandlerTests.Click(f, "cmdExit")
+                                                  End If
+                                              End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"schedule", Sub()
+                             PropertyForm.OpenForm(CLng(prop.PropertyUC))
+                             EventHandlerTests.Member(window(), "cmbDealType").SetComboSelectionValue("2")
+                             EventHandlerTests.Click(window(), "cmdNewDeal")
+                             EventHandlerTests.Member(window(), "cmbDealStatus").SetComboSelectionValue(Statuses(window())(0))
+                             EventHandlerTests.Click(window(), "cmdSave")
+                             For i As Integer = 1 To 3
+                                 EventHandlerTests.Click(window(), "cmdProcessingSchedule")
+                             Next
+                         End Sub}}, drive)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"Appraisal Date"}, left)
+    End Sub
+
 End Class
