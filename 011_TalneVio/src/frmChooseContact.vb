@@ -411,6 +411,8 @@ Public Class frmChooseContact
             cmdAddAll.Enabled = False
         End If
 
+        selectedindex = -1
+
         If gexAll.RowCount > 0 Then
             gexAll.SelectedItems.Clear()
             gexAll.SelectedItems.Add(0)
