@@ -279,4 +279,20 @@ Public Class TransactionFormTests
         TalneVioApp.MainForm.Dispose()
     End Sub
 
+    ' A quote's rate details changed in the details window and left with Cancel are not taken into
+    ' the quote.
+    <Fact>
+    Public Sub RateDetailsLeftWithCancelLeaveTheQuoteAsItWas()
+        WindowsOpenTests.LogIn()
+        Dim quote As New TransFinanceDetailsControl
+        M(quote, "txtCapRate").Text = "5"
+        Dim before As String = M(quote, "txtCapRate").Text
+        ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmDealFinancingQuoteDetails), Sub(f)
+                                                        M(f, "txtCapRate").Text = "9"
+                                                        EventHandlerTests.Click(f, "SrButton1")
+                                                    End Sub}}, Sub() EventHandlerTests.Click(quote, "BtnDetails"))
+        Assert.Equal(before, M(quote, "txtCapRate").Text)
+    End Sub
+
 End Class
