@@ -157,4 +157,27 @@ Public Class ToolsLeadsTests
         End Try
     End Sub
 
+    ' My Leads: a response typed in and left with Exit, Yes answered to the save question, is saved
+    ' with the lead as Save saves it.
+    <Fact>
+    Public Sub MyLeadsExitWithYesSavesTheResponse()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim batch As Integer
+        Dim uc As Integer = NewLeads(userID, batch)(0)
+        Call (New SRBusinessLogic.SRBLLeads).AssignLeads(New ZallaLix.clsLead With {.LeadUC = uc, .LeadUserID_FK = userID, .LeadAssignmentStatusUC = FenriLio.Enums.eLeadAssignmentStatuses.eAssigned})
+        ContactsFolderTests.ContactsFolder()
+        Dim asked As New List(Of String)
+        ContactsFolderTests.Answering(DialogResult.Yes, asked, Sub() ContactsFolderTests.Driving(New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(LeadsForm), Sub(f)
+                                     EventHandlerTests.Click(f, "cmdReturn")
+                                     f.Close()
+                                 End Sub},
+            {GetType(frmLeadResponse), Sub(f)
+                                           CType(EventHandlerTests.Member(f, "cmbStatus"), ComboBox).SelectedIndex = 0
+                                           EventHandlerTests.Click(f, "cmdExit")
+                                       End Sub}}, Sub() CommandTests.MenuItem("&Tools", "My Leads").PerformClick()))
+        Assert.Equal({"Would you like to save changes?"}, asked)
+        Assert.Equal("Return", (New SRBusinessLogic.SRBLLeads).GetLead(uc).LeadResponseStatus)
+    End Sub
+
 End Class
