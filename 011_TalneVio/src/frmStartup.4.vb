@@ -224,6 +224,9 @@ Partial Public Class frmStartup
             MsgBoxes.StandardError("Username already exists. Please choose a different username.", "Invalid Username")
         Catch ex As Exception
             ErrorHandling.HandleError(ex, "", False, False)
+            If Me.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+            End If
         End Try
     End Sub
     Private Sub cmdRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRegister.Click
