@@ -151,6 +151,7 @@ Public Class SRCRegEdit
 
         Catch ex As Exception
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
 
@@ -167,6 +168,7 @@ Public Class SRCRegEdit
 
         Catch ex As Exception
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
 
@@ -182,6 +184,7 @@ Public Class SRCRegEdit
             Return CStr(rkSubkey.GetValue("CSDVersion"))
         Catch ex As Exception
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
 
@@ -197,6 +200,7 @@ Public Class SRCRegEdit
             Return CStr(rkSubkey.GetValue("ProductName"))
         Catch ex As Exception
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
 
         End Try
@@ -290,6 +294,7 @@ Public Class SRCRegEdit
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
     End Function
@@ -310,7 +315,7 @@ Public Class SRCRegEdit
             DB_NetworkServer = CStr(rkSubkey.GetValue("NetworkServer"))
             Return DB_NetworkServer
         Catch ex As System.Security.SecurityException
-            Throw New System.Security.SecurityException()
+            Throw
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         Finally
@@ -335,10 +340,11 @@ Public Class SRCRegEdit
                 Return True
             End If
         Catch ex As System.Security.SecurityException
-            Throw New System.Security.SecurityException()
+            Throw
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         Finally
+            If Not rkSubkey Is Nothing Then rkSubkey.Close()
             rkSubkey = Nothing
         End Try
 

@@ -41,12 +41,13 @@ Public Class RegistryFunctions
                    RegistryReadKey = objFolderKey.GetValue(key)
                End If
            Catch ex As Security.SecurityException
-               Throw New Security.SecurityException
+               Throw
            Catch ex As Exception
                Throw New Exception(ex.Message, ex.InnerException)
            Finally
                objRalneTo.Dispose()
                objRalneTo = Nothing
+               If Not objFolderKey Is Nothing Then objFolderKey.Close()
                objFolderKey = Nothing
            End Try
        End Function
@@ -59,6 +60,7 @@ Public Class RegistryFunctions
            Catch ex As Exception
 
            Finally
+               If Not objFolderKey Is Nothing Then objFolderKey.Close()
                objFolderKey = Nothing
            End Try
        End Function
