@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 Imports FenriLio.Functions
 Imports FenriLio.Functions.SQLFormat
@@ -19,6 +20,12 @@ Public Class SQLFormatTests
         Assert.Equal("(State IN ('CA','NY'))", AddToW("", "State", "CA ,  NY", eDataType.eText))
         Assert.Equal("(Units IN ('1','3'))", AddToW("", "Units", "1, x, 3", eDataType.eNumber))
         Assert.Equal("(Name LIKE '%a%' OR Name LIKE '%b%')", AddToW("", "Name", "a,b", eDataType.eText, eTextMatchType.Middle))
+    End Sub
+
+    <Fact>
+    Public Sub ListsWithNoValidEntryLeaveTheWhereUnchanged()
+        Assert.Equal("x", AddToW("x", "Units", "a, b", eDataType.eNumber))
+        Assert.Equal("x", AddToW("x", "Closed", "a, b", eDataType.eDate))
     End Sub
 End Class
 
@@ -54,5 +61,24 @@ Public Class DataTableHelperTests
         dt.Rows.Add(DBNull.Value)
         dt.Rows.Add("(200)")
         Assert.Equal(800.5, DataTableHelper.GetDataTableColumnTotal(dt, "Price"))
+    End Sub
+End Class
+
+Public Class DocumentTests
+    <Fact>
+    Public Sub NameWithoutExtensionIgnoresADotInTheFolder()
+        Assert.Equal("readme", Document.GetDocumentNameWOExtFromPath("C:\my.docs\readme"))
+        Assert.Equal("b", Document.GetDocumentNameWOExtFromPath("C:\a\b.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub RenameWithOverwriteReplacesTheDestination()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "new.log"), "new")
+        File.WriteAllText(Path.Combine(dir, "old.log"), "old")
+        Assert.True(Document.RenameFile(Path.Combine(dir, "new.log"), Path.Combine(dir, "old.log"), True))
+        Assert.Equal("new", File.ReadAllText(Path.Combine(dir, "old.log")))
+        Directory.Delete(dir, True)
     End Sub
 End Class

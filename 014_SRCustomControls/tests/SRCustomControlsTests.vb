@@ -142,4 +142,15 @@ Public Class SRCustomControlsTests
             Assert.Equal(-1, combo.SetMCComboSelectionValue(""))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MultiColumnComboWithABlankRecordSelectsByAnotherColumn()
+        Using f As New Form
+            Dim combo As New SRMCCComboBox
+            f.Controls.Add(combo)
+            combo.FillMCComboboxWithDataTable(Table(), True, True, True)
+            combo.SetMCComboSelectionWhere("Display", "Seller")
+            Assert.Equal("7", combo.GetMCComboSelectionValue())
+        End Using
+    End Sub
 End Class
