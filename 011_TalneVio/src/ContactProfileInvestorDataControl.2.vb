@@ -42,12 +42,15 @@ Partial Public Class ContactProfileInvestorDataControl
 
     End Sub
 
+    Private mbChangeHandlersLoaded As Boolean
+
     ''' <summary>
-    ''' Every editable field must be wired here, or edits to it never raise ChangedItems. Call this
-    ''' only once, because each extra call adds the handlers again and every change is then reported
-    ''' once per call.
+    ''' Every editable field must be wired here, or edits to it never raise ChangedItems. Only the
+    ''' first call adds the handlers, so every change is reported once.
     ''' </summary>
     Private Sub LoadChangeEventHandlers()
+        If mbChangeHandlersLoaded Then Exit Sub
+        mbChangeHandlersLoaded = True
 
         AddHandler Me.chkNeeds1031.CheckedChanged, AddressOf Changed_Items
         AddHandler Me.txt1031Date.ValueChanged, AddressOf Changed_Items

@@ -13,11 +13,15 @@ Partial Public Class ContactProfileLenderDataControl
     ''' </summary>
     Public Delegate Sub ChangedItemsEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
+    Private mbChangeHandlersLoaded As Boolean
+
     ''' <summary>
     ''' Every edit the panel reports is wired here to Changed_Items. A new input control must be
     ''' added to this list, or edits to it will never raise ChangedItems.
     ''' </summary>
     Private Sub LoadChangeEventHandlers()
+        If mbChangeHandlersLoaded Then Exit Sub
+        mbChangeHandlersLoaded = True
         AddHandler txtNotes.TextChanged, AddressOf Changed_Items
         ' The chooser buttons count as an edit on every click, whether or not the selection in the
         ' list actually changes.
