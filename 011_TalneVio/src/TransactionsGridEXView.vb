@@ -26,6 +26,7 @@ Public Class TransactionsGridEXView
             Dim blDeal As New SRBusinessLogic.SRBLDeal
             ' Only the first selected row is checked, even though the layout allows multiple
             ' selection.
+            If GridEX.SelectedItems.Count = 0 Then Return False
             CurrentDeal = GridEX.SelectedItems(0)
 
             ' The DealUC cell text must convert to an integer for CInt to succeed.
