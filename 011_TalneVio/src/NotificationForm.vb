@@ -1143,10 +1143,12 @@ Public Class NotificationForm
                 Return True
             End If
         Catch ex As System.ComponentModel.Win32Exception
-            ' Only the no-associated-application case shows a message; other Win32 errors end
-            ' without one.
+            ' Only the no-associated-application case shows this message; other Win32 errors go
+            ' to the standard error handler.
             If InStr(ex.Message, "No application is associated with the specified file for this operation.") > 0 Then
                 Call [Global].MsgBoxes.StandardError("The document you are trying to open has an invalid extension or there is no application associated with this file extension.", "TalneVio")
+            Else
+                [Global].ErrorHandling.HandleError(ex, "", False, False)
             End If
         Catch ex As Exception
             [Global].ErrorHandling.HandleError(ex, "", False, False)
