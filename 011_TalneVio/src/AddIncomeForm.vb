@@ -159,11 +159,9 @@ Public Class AddIncomeForm
     Private Sub gexAddIncome_CellUpdated(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexAddIncome.CellUpdated
         If e.Column.Key = "Amount" Then
 
-            ' The total is recalculated here only when the edited amount parses to a nonzero
-            ' number.
-            If Val(TalneVio.Global.Functions.DataFormat.GetOnlyNumbersAndDecimal(GetSelectedCellValue(gexAddIncome, "Amount", True, True))) <> 0 Then
-                CalculateTotalAddIncome()
-            End If
+            ' The total is recalculated whenever an amount changes, including when it is cleared
+            ' or set to zero.
+            CalculateTotalAddIncome()
 
         End If
 
@@ -198,9 +196,9 @@ Public Class AddIncomeForm
                 Case MsgBoxResult.Yes
                     Dim gxrSelectedRow As GridEXRow = GetSelectedRow(gexAddIncome, False)
 
-                    ' The grid row's bound data row is deleted, whatever its position in the table.
+                    ' The grid shows the table's default view, so its row position indexes that view.
                     ' Delete marks the row rather than removing it, and Refetch drops it from view.
-                    DirectCast(gxrSelectedRow.DataRow, DataRowView).Row.Delete()
+                    AddIncomecoldatatable.DefaultView(gxrSelectedRow.RowIndex).Row.Delete()
                     'refresh the grid
                     gexAddIncome.Refetch()
 
