@@ -202,4 +202,40 @@ Public Class PropertyDialogTests
         Assert.Equal({True}, usable)
     End Sub
 
+    ' Of three saved expenses the first one listed is deleted, and then again the first one listed (Yes to each
+    ' question): the two chosen are gone and the third is what the property keeps.
+    <Fact>
+    Public Sub TwoExpensesDeletedOneAfterTheOtherLeaveTheThird()
+        Dim p As ZallaLix.clsProperty = NewProperty("Delete test")
+        Dim properties As New SRBusinessLogic.SRBLProperty
+        Dim saved As ZallaLix.clsProperty = properties.GetPropertySimple(CLng(p.PropertyUC))
+        properties.InitializePart(saved, ZallaLix.clsProperty.eParts.eExpense)
+        For Each name As String In {"Insurance", "Repairs", "Taxes"}
+            saved.ExpensesCollection.Add(New ZallaLix.clsExpenses With {.ExpensesName = name, .ExpensesAmountCurr = "100", .ExpensesYearCurr = CStr(Now.Year), .ExpensesYearColA = CStr(Now.Year - 1), .ExpensesYearColB = CStr(Now.Year - 2), .MarkToSave = True})
+        Next
+        Assert.True(properties.SaveProperty(saved))
+        Dim deleted As New List(Of String), kept As New List(Of String), messages As New List(Of String)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic), Sub(f) f.DialogResult = DialogResult.Yes},
+            {GetType(ExpenseForm), Sub(f)
+                                       Dim list As Janus.Windows.GridEX.GridEX = Member(f, "gexExpenses")
+                                       Try
+                                           For Each time As Integer In {1, 2}
+                                               list.Row = 0
+                                               deleted.Add(list.GetRow(0).Cells("Expense").Text)
+                                               EventHandlerTests.Click(f, "cmdDeleteExpense")
+                                           Next
+                                       Finally
+                                           Save(f)
+                                       End Try
+                                   End Sub}}
+        Dim failed As List(Of String) = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+            {"the expenses", DialogThenSave(p, "cmdExpenses")},
+            {"the property again", Sub() kept.AddRange(CType(Member(PropertyWindow(CInt(p.PropertyUC)), "gexExpenses"), Janus.Windows.GridEX.GridEX).GetRows().Select(Function(r) r.Cells("Expense").Text).Where(Function(t) t <> ""))}}, drive, messages)
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal(2, messages.Count)
+        Assert.Equal(2, deleted.Distinct().Count())
+        Assert.Equal({"Insurance", "Repairs", "Taxes"}.Except(deleted), kept)
+    End Sub
+
 End Class
