@@ -42,22 +42,19 @@ Public Class DuplicateContactList
         ' (MyTeams) are listed.
         If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             'get teams
-            If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                MainSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
-                          "cast(0 as bit) as [Main], ABE.ABookEntityTypeName as [Type], " & _
-                          "AB.ABookFirstName as [First Name], AB.ABookLastName as [Last Name], " & _
-                          "AB.ABookCompanyName as [Company Name], AB.ABookEnterDTStamp as [Date Entered], " & _
-                          "ABRU.ABookFileAs AS Owner, tU.ABookUniqueCode_FK as Hidden_UserUC " & _
-                          "FROM dbo.tblAddressBook AB " & _
-                          "INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode " & _
-                          "INNER JOIN dbo.vw_UnformatedPhoneNumber uPN ON AB.ABookUniqueCode = uPN.ABookUniqueCode " & _
-                          "LEFT JOIN (SELECT tAB.ABookFileAs, tABRU.ABookUC_FK FROM dbo.tblABookRelatedUsers tABRU INNER JOIN dbo.tblAddressBook tAB ON tAB.ABookUniqueCode = tABRU.ABookUC_FK) ABRU ON AB.ABookUniqueCode = ABRU.ABookUC_FK " & _
-                          "LEFT JOIN dbo.tblUserSecurity tU ON AB.ABookUniqueCode = tU.ABookUniqueCode_FK " & _
-                          "INNER JOIN dbo.tblABookEntityType ABE ON AB.ABookEntityTypeUC_FK = ABE.ABookEntityTypeUC " & _
-                          "INNER JOIN dbo.tblStatus ON AB.ABookStatusUC_FK = StatusUC WHERE StatusType = 'Contact' " & _
-                          "and ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & FenriLio.PublicVariables.MyTeams & ") "
-
-            End If
+            MainSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
+                      "cast(0 as bit) as [Main], ABE.ABookEntityTypeName as [Type], " & _
+                      "AB.ABookFirstName as [First Name], AB.ABookLastName as [Last Name], " & _
+                      "AB.ABookCompanyName as [Company Name], AB.ABookEnterDTStamp as [Date Entered], " & _
+                      "ABRU.ABookFileAs AS Owner, tU.ABookUniqueCode_FK as Hidden_UserUC " & _
+                      "FROM dbo.tblAddressBook AB " & _
+                      "INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode " & _
+                      "INNER JOIN dbo.vw_UnformatedPhoneNumber uPN ON AB.ABookUniqueCode = uPN.ABookUniqueCode " & _
+                      "LEFT JOIN (SELECT tAB.ABookFileAs, tABRU.ABookUC_FK FROM dbo.tblABookRelatedUsers tABRU INNER JOIN dbo.tblAddressBook tAB ON tAB.ABookUniqueCode = tABRU.ABookUC_FK) ABRU ON AB.ABookUniqueCode = ABRU.ABookUC_FK " & _
+                      "LEFT JOIN dbo.tblUserSecurity tU ON AB.ABookUniqueCode = tU.ABookUniqueCode_FK " & _
+                      "INNER JOIN dbo.tblABookEntityType ABE ON AB.ABookEntityTypeUC_FK = ABE.ABookEntityTypeUC " & _
+                      "INNER JOIN dbo.tblStatus ON AB.ABookStatusUC_FK = StatusUC WHERE StatusType = 'Contact' " & _
+                      "and ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & FenriLio.PublicVariables.MyTeams & ") "
 
         Else
             'show everything, taggled if from user
@@ -178,22 +175,19 @@ Public Class DuplicateContactList
 
         If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
             'get teams
-            If ZallaLix.[Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                StrSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
-                          "cast(0 as bit) as [Main], ABE.ABookEntityTypeName as [Type], " & _
-                          "AB.ABookFirstName as [First Name], AB.ABookLastName as [Last Name], " & _
-                          "AB.ABookCompanyName as [Company Name], AB.ABookEnterDTStamp as [Date Entered], " & _
-                          "ABRU.ABookFileAs AS Owner, tU.ABookUniqueCode_FK as Hidden_UserUC " & _
-                          "FROM dbo.tblAddressBook AB " & _
-                          "INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode " & _
-                          "INNER JOIN dbo.vw_UnformatedPhoneNumber uPN ON AB.ABookUniqueCode = uPN.ABookUniqueCode " & _
-                          "LEFT JOIN (SELECT tAB.ABookFileAs, tABRU.ABookUC_FK FROM dbo.tblABookRelatedUsers tABRU INNER JOIN dbo.tblAddressBook tAB ON tAB.ABookUniqueCode = tABRU.ABookUC_FK) ABRU ON AB.ABookUniqueCode = ABRU.ABookUC_FK " & _
-                          "LEFT JOIN dbo.tblUserSecurity tU ON AB.ABookUniqueCode = tU.ABookUniqueCode_FK " & _
-                          "INNER JOIN dbo.tblABookEntityType ABE ON AB.ABookEntityTypeUC_FK = ABE.ABookEntityTypeUC " & _
-                          "INNER JOIN dbo.tblStatus ON AB.ABookStatusUC_FK = StatusUC WHERE StatusType = 'Contact' " & _
-                          "and ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & FenriLio.PublicVariables.MyTeams & ") "
-
-            End If
+            StrSQL = "SELECT DISTINCT AB.ABookUniqueCode as Hidden_ABookUniqueCode, cast(0 as bit) as [Duplicate], " & _
+                      "cast(0 as bit) as [Main], ABE.ABookEntityTypeName as [Type], " & _
+                      "AB.ABookFirstName as [First Name], AB.ABookLastName as [Last Name], " & _
+                      "AB.ABookCompanyName as [Company Name], AB.ABookEnterDTStamp as [Date Entered], " & _
+                      "ABRU.ABookFileAs AS Owner, tU.ABookUniqueCode_FK as Hidden_UserUC " & _
+                      "FROM dbo.tblAddressBook AB " & _
+                      "INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode " & _
+                      "INNER JOIN dbo.vw_UnformatedPhoneNumber uPN ON AB.ABookUniqueCode = uPN.ABookUniqueCode " & _
+                      "LEFT JOIN (SELECT tAB.ABookFileAs, tABRU.ABookUC_FK FROM dbo.tblABookRelatedUsers tABRU INNER JOIN dbo.tblAddressBook tAB ON tAB.ABookUniqueCode = tABRU.ABookUC_FK) ABRU ON AB.ABookUniqueCode = ABRU.ABookUC_FK " & _
+                      "LEFT JOIN dbo.tblUserSecurity tU ON AB.ABookUniqueCode = tU.ABookUniqueCode_FK " & _
+                      "INNER JOIN dbo.tblABookEntityType ABE ON AB.ABookEntityTypeUC_FK = ABE.ABookEntityTypeUC " & _
+                      "INNER JOIN dbo.tblStatus ON AB.ABookStatusUC_FK = StatusUC WHERE StatusType = 'Contact' " & _
+                      "and ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & FenriLio.PublicVariables.MyTeams & ") "
 
         Else
             'show everything, taggled if from user

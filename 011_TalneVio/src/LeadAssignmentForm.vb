@@ -109,9 +109,7 @@ Public Class LeadAssignmentForm
         Dim myChooseForm As frmChoose
 
         If AdminSettings.TeamSettings.EnableTeams = "True" AndAlso AdminSettings.TeamSettings.FilterByTeams = "True" Then
-            If AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                myNewSQL = "select distinct isnull(abooklocationstate, '') as state from tblAddressBook AB LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") ORDER BY State"
-            End If
+            myNewSQL = "select distinct isnull(abooklocationstate, '') as state from tblAddressBook AB LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") ORDER BY State"
         Else
             myNewSQL = "select distinct isnull(abooklocationstate, '') as state from tblAddressBook AB LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' ORDER BY State"
         End If
@@ -134,9 +132,7 @@ Public Class LeadAssignmentForm
         Dim myChooseForm As frmChoose
 
         If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-            If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                myNewSQL = "select distinct isnull(abooklocationcity, '') as city from tblAddressBook AB INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
-            End If
+            myNewSQL = "select distinct isnull(abooklocationcity, '') as city from tblAddressBook AB INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead' AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
         Else
             myNewSQL = "select distinct isnull(abooklocationcity, '') as city from tblAddressBook AB LEFT join tblABookLocation ABL on AB.ABookUniqueCode=ABL.ABookUniqueCode_FK inner join tblStatus ON tblStatus.StatusUC = AB.ABookStatusUC_FK WHERE StatusType = 'Lead'"
         End If
@@ -379,11 +375,9 @@ Public Class LeadAssignmentForm
 
         'determine the sql to use to retrieve the leads to assign
         If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-            If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                ' DISTINCT is needed because the team join returns one row per related team for
-                ' each lead.
-                mySQL = "SELECT DISTINCT LeadUC FROM tblLeads LDS INNER JOIN tblAddressBook AB ON LDS.LeadABookUC_FK = AB.ABookUniqueCode INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode  LEFT JOIN tblImportBatch IB ON IB.ImportBatchUC = AB.ABookImportBatchUC_FK"
-            End If
+            ' DISTINCT is needed because the team join returns one row per related team for
+            ' each lead.
+            mySQL = "SELECT DISTINCT LeadUC FROM tblLeads LDS INNER JOIN tblAddressBook AB ON LDS.LeadABookUC_FK = AB.ABookUniqueCode INNER JOIN dbo.tblABookRelatedTeam ABRT ON ABRT.ABookUniqueCode_FK = AB.ABookUniqueCode  LEFT JOIN tblImportBatch IB ON IB.ImportBatchUC = AB.ABookImportBatchUC_FK"
         Else
             mySQL = "SELECT DISTINCT LeadUC FROM tblLeads LDS INNER JOIN tblAddressBook AB ON LDS.LeadABookUC_FK = AB.ABookUniqueCode LEFT JOIN tblImportBatch IB ON IB.ImportBatchUC = AB.ABookImportBatchUC_FK"
         End If
@@ -399,9 +393,7 @@ Public Class LeadAssignmentForm
         Dim myAddedWhere As String
 
         If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True" AndAlso ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-            If ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "True" Then
-                myAddedWhere = "LeadIsDeleted = 0 AND ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
-            End If
+            myAddedWhere = "LeadIsDeleted = 0 AND ABookDeleted = 0 AND ABRT.TeamUC_FK IN (" & MyTeams & ") "
         Else
             myAddedWhere = "LeadIsDeleted = 0 AND ABookDeleted = 0"
         End If
