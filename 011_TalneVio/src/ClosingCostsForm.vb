@@ -106,14 +106,8 @@ Public Class ClosingCostsForm
 
     Private Sub gexClosingCosts_CellUpdated(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexClosingCosts.CellUpdated
         If e.Column.Key = "Amount" Then
-            'Calculate new total if makes sense
-            Dim NewCostString As String = Functions.GridEx.GetSelectedCellValue(gexClosingCosts, "Amount", True, True)
-            ' A zero or non-numeric amount also recalculates, so a cleared amount drops out of the total.
-            If Val(Functions.DataFormat.GetOnlyNumbersAndDecimal(NewCostString)) <> 0 Then
-                CalculateTotalClosingCosts()
-            Else
-                CalculateTotalClosingCosts()
-            End If
+            ' Every amount change recalculates, so a cleared or zero amount drops out of the total.
+            CalculateTotalClosingCosts()
         End If
         ' Every edit, not only amount changes, flags the row in the hidden column and enables
         ' Save.

@@ -1696,16 +1696,11 @@ Public Class CommissionForm
         If response <> MsgBoxResult.Yes Then Exit Sub
 
         Dim rowin As Janus.Windows.GridEX.GridEXRow
-        ' The grid row's bound data row is deleted, whatever its position in the table.
         rowin = Global.TalneVio.Global.Functions.GridEx.GetSelectedRow(gx, False)
 
-        If gx.Name = "gxThirdPartySplits" Then
-            DirectCast(rowin.DataRow, DataRowView).Row.Delete()
-
-        ElseIf gx.Name = "gxInternalSplits" Then
-            DirectCast(rowin.DataRow, DataRowView).Row.Delete()
-
-        End If
+        ' The grid row's bound data row is deleted, whatever its position in the table of
+        ' either split grid.
+        DirectCast(rowin.DataRow, DataRowView).Row.Delete()
         ' Refetch redraws the grid, and ValidateGridex recomputes the totals without the deleted
         ' row.
         gx.Refetch()
