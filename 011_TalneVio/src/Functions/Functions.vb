@@ -276,7 +276,6 @@ Public Class Data
 
     Public Shared Function GetCommaSeparatedStringFromDataTable(ByVal dt As DataTable, ByVal columnName As String, Optional ByVal onlychecked As Boolean = False, Optional ByVal checkedcolumnname As String = "", Optional ByVal removeduplicates As Boolean = False, Optional ByVal delimiter As String = ",", Optional ByVal EachItemIsString As Boolean = False) As String
         Dim str As String = ""
-        Dim temp As String
         Dim i As Integer
 
         If Not dt Is Nothing Then
@@ -301,12 +300,7 @@ Public Class Data
                             str = str & IIf(str = "", "", delimiter) & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString)
                         End If
                     Else
-                        If EachItemIsString Then
-                            temp = "'" & Replace(dt.Rows(i).Item(columnName) & "", "'", "''") & "'"
-                            str = str & IIf(str = "", "", delimiter) & Trim(temp)
-                        Else
-                            str = str & IIf(str = "", "", delimiter) & Trim(dt.Rows(i).Item(columnName))
-                        End If
+                        str = str & IIf(str = "", "", delimiter) & FormatListItem(dt.Rows(i).Item(columnName), EachItemIsString)
                     End If
                 Next
             End If
