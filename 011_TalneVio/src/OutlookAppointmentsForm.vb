@@ -169,17 +169,11 @@ Public Class OutlookAppointmentsForm
             Me.ProgressBar1.Visible = True
             Me.lblStatus.Visible = True
             Select Case OpenMode
-                Case eMode.eExporting
+                Case eMode.eExporting, eMode.eExportTodo
                     Me.lblStatus.Text = "Export Complete"
-                Case eMode.eImporting
+                Case eMode.eImporting, eMode.eImportTodo
                     Me.lblStatus.Text = "Import Complete"
-                Case eMode.eSynching
-                    Me.lblStatus.Text = "Synchronization Complete"
-                Case eMode.eExportTodo
-                    Me.lblStatus.Text = "Export Complete"
-                Case eMode.eImportTodo
-                    Me.lblStatus.Text = "Import Complete"
-                Case eMode.eSyncTodo
+                Case eMode.eSynching, eMode.eSyncTodo
                     Me.lblStatus.Text = "Synchronization Complete"
             End Select
             Application.DoEvents()
