@@ -56,8 +56,11 @@ Public Class frmAdminDealSettings
             FillDealSettingsObject(.DealSettings) 'update the property in memory
         End With
         SaveSettings = ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.SaveSettingsToDb
-        If Not SaveSettings Then ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.FileNumberType = previousFileNumberType
-        If SaveSettings Then Me.cmdSave.Enabled = False
+        If SaveSettings Then
+            Me.cmdSave.Enabled = False
+        Else
+            ZallaLix.Global.PublicVariables.AdminSettings.DealSettings.FileNumberType = previousFileNumberType
+        End If
     End Function
 
     ''' <summary>
