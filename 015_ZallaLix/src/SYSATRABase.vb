@@ -168,6 +168,7 @@ Public Class SYSATRABase
     Public Function ExecuteDatabaseRestore(ByVal DBName As String, ByVal path As String, ByVal password As String) As Integer
         Try
             'Restore database to 2002 database
+            ComSQL = New SqlCommand
             OpenConnection()
             ComSQL.Connection = Connection
             Dim sDBName As String = "[" & Replace(DBName & "", "]", "]]") & "]"
@@ -509,7 +510,7 @@ Public Class SYSATRABase
         ExitFor = False
 
         MDACKey = MY_REGISTRY_CLASS.RegistryReadMDACKey
-        Do Until LenMDAC = Len(MDACKey) Or ExitFor
+        Do Until LenMDAC > Len(MDACKey) Or ExitFor
 
             OneKey = Mid(MDACKey, LenMDAC, 1)
 
@@ -684,6 +685,7 @@ Public Class SYSATRABase
                                 End If
                             Else
                                 StartMSDEService()
+                                Thread.Sleep(5000) 'Let's wait till operation is done
                                 iService = iService + 1
                                 If iService <= 2 Then
                                     bRETRY_SERVICE = True
