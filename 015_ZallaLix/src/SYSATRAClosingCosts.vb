@@ -169,6 +169,8 @@ Public Class SYSATRAClosingCosts
 				SaveClosingCosts(Liab)
 			End If
 		Next
+
+		Return True
 	End Function
 
 	Public Function GetClosingCostsCollection(ByVal PropertyUC As Int64) As clsClosingCostsCollection
