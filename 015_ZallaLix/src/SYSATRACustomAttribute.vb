@@ -266,6 +266,8 @@ Public Class SYSATRACustomAttribute
             End If
         Next
 
+        Return True
+
     End Function
     ''' <summary>
     ''' Returns an empty collection when the record has no attributes. Items keep the row order of
