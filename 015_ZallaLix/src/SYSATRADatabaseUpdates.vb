@@ -400,9 +400,11 @@ Public Class SYSATRADatabaseUpdates
         scriptversionsdone = scriptversionsdone & IIf(scriptversionsdone = "", "", "*") & LCase(filename)
 
         ' Runs on this class's own open connection, which is closed once the file is done.
-        ExecuteSqlScriptFile(sqlscriptfolder, filename, Me.Connection, updatemessage, IgnoreErrorMessages)
-
-        CloseConnection()
+        Try
+            ExecuteSqlScriptFile(sqlscriptfolder, filename, Me.Connection, updatemessage, IgnoreErrorMessages)
+        Finally
+            CloseConnection()
+        End Try
     End Function
 
     ''' <summary>
@@ -455,6 +457,7 @@ Public Class SYSATRADatabaseUpdates
         End If
 
         Sfile = New System.IO.StreamReader(SqlScriptFile)
+        Try
         While Sfile.Peek() > -1
             SqlScriptLine = Sfile.ReadLine()
             IntCount += 1
@@ -478,8 +481,9 @@ Public Class SYSATRADatabaseUpdates
                 FileReader.WriteLine(SqlScriptLine)
             End If
         End While
-
-        Sfile.Close()
+        Finally
+            Sfile.Close()
+        End Try
 
         ' Runs whatever follows the last GO. If the file ends with a GO line, this text is
         ' empty and ExecuteSqlBatch returns at once.
@@ -1030,13 +1034,13 @@ Public Class SYSATRADatabaseUpdates
 
                     '***** CONTRACT HARD DATE
                     If Not dtsched.Rows(i).Item("DealProcScheduleContractHardDate") & "" = "" Or Not dtsched.Rows(i).Item("DealProcScheduleContractHardDateApptUC_FK") & "" = "" Then
-                        SQL = SQL & vbNewLine & SetupNewClause(newproclistuc, dealtypeuc_fk, currentrecordtopaste_uc, dtsched.Rows(i).Item("DealProcScheduleContractHardDate") & "", "Commitment Expiration Date", "NULL", False, IIf(dtsched.Rows(i).Item("DealProcScheduleContractHardDateApptUC_FK") & "" = "", 0, 1), False, due_diligence, dateenteredproc, userenteredproc, datemodifiedproc, usermodifiedproc, dtsched.Rows(i).Item("DealProcScheduleContractHardDateApptUC_FK") & "", "NULL")
+                        SQL = SQL & vbNewLine & SetupNewClause(newproclistuc, dealtypeuc_fk, currentrecordtopaste_uc, dtsched.Rows(i).Item("DealProcScheduleContractHardDate") & "", "Contract Hard Date", "NULL", False, IIf(dtsched.Rows(i).Item("DealProcScheduleContractHardDateApptUC_FK") & "" = "", 0, 1), False, due_diligence, dateenteredproc, userenteredproc, datemodifiedproc, usermodifiedproc, dtsched.Rows(i).Item("DealProcScheduleContractHardDateApptUC_FK") & "", "NULL")
                         newproclistuc = newproclistuc + 1
                     End If
 
                     '***** RATE LOCK EXPIRATION DATE
                     If Not dtsched.Rows(i).Item("DealProcScheduleRateLockExpDate") & "" = "" Or Not dtsched.Rows(i).Item("DealProcScheduleRateLockExpDateApptUC_FK") & "" = "" Then
-                        SQL = SQL & vbNewLine & SetupNewClause(newproclistuc, dealtypeuc_fk, currentrecordtopaste_uc, dtsched.Rows(i).Item("DealProcScheduleRateLockExpDate") & "", "Commitment Expiration Date", "NULL", False, IIf(dtsched.Rows(i).Item("DealProcScheduleRateLockExpDateApptUC_FK") & "" = "", 0, 1), False, due_diligence, dateenteredproc, userenteredproc, datemodifiedproc, usermodifiedproc, dtsched.Rows(i).Item("DealProcScheduleRateLockExpDateApptUC_FK") & "", "NULL")
+                        SQL = SQL & vbNewLine & SetupNewClause(newproclistuc, dealtypeuc_fk, currentrecordtopaste_uc, dtsched.Rows(i).Item("DealProcScheduleRateLockExpDate") & "", "Rate Lock Expiration Date", "NULL", False, IIf(dtsched.Rows(i).Item("DealProcScheduleRateLockExpDateApptUC_FK") & "" = "", 0, 1), False, due_diligence, dateenteredproc, userenteredproc, datemodifiedproc, usermodifiedproc, dtsched.Rows(i).Item("DealProcScheduleRateLockExpDateApptUC_FK") & "", "NULL")
                         newproclistuc = newproclistuc + 1
                     End If
                 Next
@@ -1055,8 +1059,9 @@ Public Class SYSATRADatabaseUpdates
     End Sub
 
     ''' <summary>
-    ''' Builds the text of one INSERT. The event, date and comments are quoted. Empty event or
-    ''' comments become NULL. A date that IsDate rejects becomes NULL. The other values go into
+    ''' Builds the text of one INSERT. The event, date, comments, entered and modified times and
+    ''' logins are quoted. Empty event, comments, times or logins become NULL. A date that IsDate
+    ''' rejects becomes NULL. The other values go into
     ''' the text exactly as passed, with an empty string becoming NULL.
     ''' </summary>
     Private Function SetupNewClause(ByVal DealProcScheduleUC As String, ByVal DealProcScheduleDealTypeUC_FK As String, ByVal DealProcScheduleRecordUC_FK As String, ByVal DealProcScheduleDate As String, ByVal DealProcScheduleEvent As String, Optional ByVal DealProcScheduleContactUC_FK As String = "NULL", Optional ByVal DealProcScheduleCompleted As String = "NULL", Optional ByVal DealProcScheduleExportAppt As String = "NULL", Optional ByVal DealProcScheduleExportToDo As String = "NULL", Optional ByVal DealProcScheduleComments As String = "NULL", Optional ByVal DealProcScheduleDateTimeEntered As String = "NULL", Optional ByVal DealProcScheduleWhoEnteredUserLogin_FK As String = "NULL", Optional ByVal DealProcScheduleDateTimeModified As String = "NULL", Optional ByVal DealProcScheduleWhoModifiedUserLogin_FK As String = "NULL", Optional ByVal DealProcScheduleApptUC_FK As String = "NULL", Optional ByVal DealProcScheduleToDoUC_FK As String = "NULL") As String
@@ -1077,18 +1082,26 @@ Public Class SYSATRADatabaseUpdates
 
         If DealProcScheduleDateTimeEntered = "" Then
             DealProcScheduleDateTimeEntered = "NULL"
+        Else
+            DealProcScheduleDateTimeEntered = "'" & Apostrophe(DealProcScheduleDateTimeEntered) & "'"
         End If
 
         If DealProcScheduleWhoEnteredUserLogin_FK = "" Then
             DealProcScheduleWhoEnteredUserLogin_FK = "NULL"
+        Else
+            DealProcScheduleWhoEnteredUserLogin_FK = "'" & Apostrophe(DealProcScheduleWhoEnteredUserLogin_FK) & "'"
         End If
 
         If DealProcScheduleDateTimeModified = "" Then
             DealProcScheduleDateTimeModified = "NULL"
+        Else
+            DealProcScheduleDateTimeModified = "'" & Apostrophe(DealProcScheduleDateTimeModified) & "'"
         End If
 
         If DealProcScheduleWhoModifiedUserLogin_FK = "" Then
             DealProcScheduleWhoModifiedUserLogin_FK = "NULL"
+        Else
+            DealProcScheduleWhoModifiedUserLogin_FK = "'" & Apostrophe(DealProcScheduleWhoModifiedUserLogin_FK) & "'"
         End If
 
         If DealProcScheduleApptUC_FK = "" Then
@@ -1675,7 +1688,7 @@ Public Class SYSATRADatabaseUpdates
 
         If Not somethingtodo Then
 
-            RaiseEvent BeginningUpdateSet(rtdt.Rows.Count, currentstepversion & " Processing Deal Contact Updates (" & currentstepnumber & " of " & totalnumberstepsinversion & ")")
+            RaiseEvent BeginningUpdateSet(rtdt.Rows.Count, currentstepversion & " Processing Rent Roll Updates (" & currentstepnumber & " of " & totalnumberstepsinversion & ")")
 
             If rtdt.Rows.Count > 0 Then
 
@@ -1744,6 +1757,11 @@ Public Class SYSATRADatabaseUpdates
                 Next
             End If
         End If
+
+        Prop.Dispose()
+        Prop = Nothing
+
+        RaiseEvent FinishedUpdateSet()
     End Sub
 
     ''' <summary>
@@ -1776,6 +1794,12 @@ Public Class SYSATRADatabaseUpdates
             ExecuteStoredProcedure()
 
             rvalue = proptouse
+
+            Dim newrow As DataRow = dtPropertyClassification.NewRow()
+            newrow.Item("PropertyClassificationUC") = proptouse
+            newrow.Item("PropertyClassificationType") = classification
+            newrow.Item("PropertyClassificationIsUnit") = True
+            dtPropertyClassification.Rows.Add(newrow)
         End If
 
         Return rvalue
@@ -2059,6 +2083,9 @@ Public Class SYSATRADatabaseUpdates
 
                 ' The key is read from objABI after SaveContactInfo.
                 GetContactUC = CStr(objABI.UniqueCode)
+
+                srdaaddressbook.Dispose()
+                srdaaddressbook = Nothing
             End If
             dttable = Nothing
         End If
