@@ -326,6 +326,8 @@ Public Class SYSATRADeal
             drs.DealRelatedSalespeopleUserIsOnlyWatcher = prs.PropertyRelatedSalespeopleUserIsOnlyWatcher
             objDealRelatedSalespeople.AddDealRelatedSalespeople(dealUC, drs)
         Next
+        objPropertyRelatedSalespeople.Dispose()
+        objDealRelatedSalespeople.Dispose()
 
     End Function
 
@@ -357,13 +359,16 @@ Public Class SYSATRADeal
         Dim deal As clsDeal
         Dim UCstring As String
 
+        SQL = "DELETE FROM tblDeal WHERE [PropertyUC_FK] = @PropertyUC"
+        InitializeCommand()
+        AddParameter("@PropertyUC", SqlDbType.Int, 4, Propertyuc)
         For Each deal In Dealcol
             If IsNumeric(deal.DealUC) Then
-                UCstring = UCstring & IIf(UCstring = "", "", ",") & deal.DealUC
+                UCstring = UCstring & IIf(UCstring = "", "", ",") & "@DealUC" & Command.Parameters.Count
+                AddParameter("@DealUC" & Command.Parameters.Count, SqlDbType.Int, 4, deal.DealUC)
             End If
         Next
-
-        InitializeCommand()
+        If UCstring <> "" Then Command.CommandText = SQL & " AND [DealUC] NOT IN (" & UCstring & ")"
         ExecuteStoredProcedure()
         DeleteDealsOnPropertyNotInCollection = True
 
