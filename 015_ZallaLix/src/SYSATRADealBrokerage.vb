@@ -77,7 +77,7 @@ Public Class SYSATRADealBrokerage
         ' This must run before the row is written, or the status compared below would already
         ' be the new one. A deal that is not yet stored reads as status 0, so any nonzero
         ' status on a new deal gets a history record.
-        Dim oldstatus As Integer = GetDealBrokerageCurrentStatusUC(CLng(brokdeal.DealBrokerageUC))
+        Dim oldstatus As Integer = GetDealBrokerageCurrentStatusUC(CLng(Val(brokdeal.DealBrokerageUC)))
         brokdeal.DealBrokerageDealUC_FK = dotemp.SaveDeal(brokdeal)
 
         Dim saved As Boolean
@@ -115,6 +115,9 @@ Public Class SYSATRADealBrokerage
         ' name the same type for the saved schedules to be found again.
         objDealProcSchedule.SaveDealProcScheduleCollection(CLng(brokdeal.DealBrokerageUC), 2, brokdeal.DealProcScheduleCollection)
 
+        shtemp.Dispose()
+        propertytemp.Dispose()
+        dotemp.Dispose()
 
         Return saved
 
@@ -343,6 +346,8 @@ Public Class SYSATRADealBrokerage
                 SaveDealBrokerage(deal)
             End If
         Next
+
+        Return True
 
     End Function
     ''' <summary>
