@@ -43,7 +43,7 @@ Public Class SYSATRADealBrokerageBid
         ' new values. It is only taken above software level 1, and only for a bid with an existing
         ' code.
         If SoftwareLevel > 1 Then
-            If brokbid.DealBrokerageBidUC <> "0" Then
+            If Val(brokbid.DealBrokerageBidUC) <> 0 Then
                 backup = GetDealBrokerageBid(CLng(brokbid.DealBrokerageBidUC))
             End If
         End If
@@ -331,6 +331,8 @@ Public Class SYSATRADealBrokerageBid
             End If
         Next
 
+        Return True
+
     End Function
 
     Public Function GetDealBrokerageBidCollection(ByVal DealBrokerageUC As Long) As clsDealBrokerageBidCollection
@@ -401,6 +403,7 @@ Public Class SYSATRADealBrokerageBid
             ' No format is given here, so the amount is logged as raw text rather than as
             ' currency.
             Me.BidCompareFields(Bid_uc, "Mortgage Contingency Amount", oldBid.DealBrokerageBidMortgageContingency, newBid.DealBrokerageBidMortgageContingency, newBid.DealBrokerageBidWhoModifiedUserLogin_FK)
+            oab.Dispose()
 
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
