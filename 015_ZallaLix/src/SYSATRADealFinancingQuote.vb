@@ -103,7 +103,7 @@ Public Class SYSATRADealFinancingQuote
         AddParameter("@DealFinancingQuoteCapRate", SqlDbType.SmallMoney, 4, SqlFormatNumberValue(financingquote.DealFinancingQuoteCapRate, True, -1))
         AddParameter("@DealFinancingQuoteIndexUC_FK", SqlDbType.Int, 4, SqlFormatNumberValue(financingquote.DealFinancingQuoteIndexUC_FK, True, -1))
         AddParameter("@DealFinancingQuoteIndexed", SqlDbType.Bit, 1, SqlFormatBooleanValue(financingquote.DealFinancingQuoteIndexed, False))
-        AddParameter("@DealFinancingQuoteIndexRateDate", SqlDbType.DateTime, 8, SqlFormatNumberValue(financingquote.DealFinancingQuoteIndexRateDate, True, -1))
+        AddParameter("@DealFinancingQuoteIndexRateDate", SqlDbType.DateTime, 8, SqlFormatDateValue(financingquote.DealFinancingQuoteIndexRateDate))
         ' The deleted flag is sent on every insert and update, so saving a quote that was loaded
         ' with the flag set keeps it flagged.
         AddParameter("@DealFinancingQuoteDeleted", SqlDbType.Bit, 1, SqlFormatBooleanValue(financingquote.DealFinancingQuoteDeleted, False))
@@ -153,7 +153,7 @@ Public Class SYSATRADealFinancingQuote
         AddParameter("@DealFinancingQuoteCapRate", SqlDbType.SmallMoney, 4, SqlFormatNumberValue(financingquote.DealFinancingQuoteCapRate, True, -1))
         AddParameter("@DealFinancingQuoteIndexUC_FK", SqlDbType.Int, 4, SqlFormatNumberValue(financingquote.DealFinancingQuoteIndexUC_FK, True, -1))
         AddParameter("@DealFinancingQuoteIndexed", SqlDbType.Bit, 1, SqlFormatBooleanValue(financingquote.DealFinancingQuoteIndexed, False))
-        AddParameter("@DealFinancingQuoteIndexRateDate", SqlDbType.DateTime, 8, SqlFormatNumberValue(financingquote.DealFinancingQuoteIndexRateDate, True, -1))
+        AddParameter("@DealFinancingQuoteIndexRateDate", SqlDbType.DateTime, 8, SqlFormatDateValue(financingquote.DealFinancingQuoteIndexRateDate))
         AddParameter("@DealFinancingQuoteDeleted", SqlDbType.Bit, 1, SqlFormatBooleanValue(financingquote.DealFinancingQuoteDeleted, False))
         AddParameter("@DealFinancingQuotePrePaymentAllowedDollar", SqlDbType.Money, 8, SqlFormatNumberValue(financingquote.DealFinancingQuotePrePaymentAllowedDollar, True, -1))
         AddParameter("@DealFinancingQuoteOptions", SqlDbType.VarChar, 50, SqlFormatCharValue(financingquote.DealFinancingQuoteOptions))
@@ -323,8 +323,11 @@ Public Class SYSATRADealFinancingQuote
         obj.DealFinancingQuoteDateRequested = CStr(row("DealFinancingQuoteDateRequested") & "")
         obj.DealFinancingQuoteReceivedQuote = CStr(row("DealFinancingQuoteReceivedQuote") & "")
         obj.DealFinancingQuoteDateReceived = CStr(row("DealFinancingQuoteDateReceived") & "")
+        obj.DealFinancingQuoteTermUC_FK = CStr(row("DealFinancingQuoteTermUC_FK") & "")
         obj.DealFinancingQuoteTerm = CStr(row("DealFinancingQuoteTerm") & "")
+        obj.DealFinancingQuoteAmortUC_FK = CStr(row("DealFinancingQuoteAmortUC_FK") & "")
         obj.DealFinancingQuoteAmort = CStr(row("DealFinancingQuoteAmort") & "")
+        obj.DealFinancingQuotePPPUC_FK = CStr(row("DealFinancingQuotePPPUC_FK") & "")
         obj.DealFinancingQuotePPP = CStr(row("DealFinancingQuotePPP") & "")
         obj.DealFinancingQuoteFees = CStr(row("DealFinancingQuoteFees") & "")
         obj.DealFinancingQuoteFeePct = CStr(row("DealFinancingQuoteFeePct") & "")
@@ -351,6 +354,7 @@ Public Class SYSATRADealFinancingQuote
         obj.DealFinancingQuotePrePaymentAllowedDollar = CStr(row("DealFinancingQuotePrePaymentAllowedDollar") & "")
         obj.DealFinancingQuoteIndexed = CStr(row("DealFinancingQuoteIndexed") & "")
         obj.DealFinancingQuoteOptions = CStr(row("DealFinancingQuoteOptions") & "")
+        obj.DealFinancingQuotePrepaymentLockout = CStr(row("DealFinancingQuotePrepaymentLockout") & "")
 
         ' Each row costs two further lookups, the latest note and the custom attributes, so a
         ' collection of N quotes makes 2N of them.
