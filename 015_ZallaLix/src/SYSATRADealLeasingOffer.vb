@@ -360,6 +360,7 @@ Public Class SYSATRADealLeasingOffer
             ' NOT IN list, so they are not flagged deleted.
             If DealLeasingOffers.MarkToSave Then SaveDealLeasingOffer(DealLeasingOffers)
         Next
+        SaveDealLeasingOfferCollection = True
     End Function
     ''' <summary>
     ''' An empty result gives an empty collection, never Nothing.
