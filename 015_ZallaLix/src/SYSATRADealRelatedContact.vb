@@ -41,6 +41,7 @@ Public Class SYSATRADealRelatedContact
             Call AddDealRelatedContact(Dealuc, dealrelatedcontact)
         Next
         Abook = Nothing
+        Return True
     End Function
 
     Public Function AddDealRelatedContact(ByVal DealUC As Long, ByVal dealrelatedcontact As clsDealRelatedContact) As Boolean
