@@ -73,6 +73,8 @@ Public Class SYSATRADealRelatedSalespeople
 
         abookda = Nothing
 
+        SaveRelatedSalespeopleCollectionOnDeal = True
+
     End Function
     Public Function AddDealRelatedSalespeople(ByVal DealUC As Long, ByVal dealrelatedSalespeople As clsDealRelatedSalespeople) As Boolean
 
