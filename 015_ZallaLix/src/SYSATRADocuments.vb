@@ -325,6 +325,8 @@ Public Class SYSATRADocuments
         tbl.DocumentDateTimeModified = row("DocumentDateTimeModified") & ""
         tbl.DocumentWhoModifiedUserLogin_FK = row("DocumentWhoModifiedUserLogin_FK") & ""
         tbl.DocumentDocTemplateUC_FK = row("DocumentDocTemplateUC_FK") & ""
+        tbl.DocumentSystemType_FK = row("DocumentSystemType_FK") & ""
+        tbl.DocumentUseType_FK = row("DocumentUseType_FK") & ""
         tbl.DocumentLocationChosenByUser = row("DocumentLocationChosenByUser") & ""
         Return tbl
     End Function
