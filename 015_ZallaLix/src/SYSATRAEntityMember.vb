@@ -31,7 +31,7 @@ Public Class SYSATRAEntityMember
     ''' </summary>
     Public Function SaveEntityMemberCollectionOnEntity(ByVal EntityContactUC As Long, ByVal EntityMembercol As clsAddressBookEntityMemberCollection, ByVal maincontactuc As Long) As Boolean
         Dim myEntityMember As clsAddressBookEntityMember
-        Dim retval As Boolean
+        Dim retval As Boolean = True
 
         DeleteEntityMembersOnEntity(EntityContactUC)
 
