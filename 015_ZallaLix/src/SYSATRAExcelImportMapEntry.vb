@@ -120,7 +120,7 @@ Public Class SYSATRAExcelImportMapEntry
     ''' </summary>
     Public Function SaveExcelImportMapEntryCollection(ByVal MapUC As Long, ByVal ExcelImportMapEntrycol As clsExcelImportMapEntryCollection) As Boolean
         Dim myExcelImportMapEntry As clsExcelImportMapEntry
-        Dim retval As Boolean
+        Dim retval As Boolean = True
 
         DeleteExcelImportMapEntrysOnMapNotInCollection(MapUC, ExcelImportMapEntrycol)
 
