@@ -210,6 +210,7 @@ Public Class SYSATRAExpenses : Inherits SYSATRABase
         Me.SaveExpenses(myExpense)
       End If
     Next
+    SaveExpensesCollection = True
    
   End Function
 
