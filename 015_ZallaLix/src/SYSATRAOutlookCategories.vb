@@ -24,6 +24,7 @@ Public Class SYSATRAOutlookCategories : Inherits SYSATRABase
             Call SaveIndividualCategoryMap(myMapCollection.UserID, myMapCollection.GetMappedCategoryData(i))
 
         Next
+        Return True
 
 
     End Function
@@ -40,6 +41,7 @@ Public Class SYSATRAOutlookCategories : Inherits SYSATRABase
         AddParameter("@OutlookCategory", SqlDbType.VarChar, 100, myFieldMap.OutlookField)
 
         ExecuteStoredProcedure()
+        Return True
 
 
 
