@@ -58,6 +58,7 @@ Public Class SYSATRAProperty
         objRelatedContact.Dispose()
         objCustomAttribute.Dispose()
         objPropertyRelatedSalespeople.Dispose()
+        objDeal.Dispose()
     End Sub
 
 
