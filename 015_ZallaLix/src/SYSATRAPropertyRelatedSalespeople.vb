@@ -23,7 +23,7 @@ Public Class SYSATRAPropertyRelatedSalespeople
 
     ''' <summary>
     ''' Replaces the property's salespeople with the collection given; an empty collection leaves
-    ''' none. DeleteWatchers defaults to False. No Return is reached, so the result is False.
+    ''' none. DeleteWatchers defaults to False. Returns True once the save completes.
     ''' </summary>
     Public Function SaveRelatedSalespeopleCollectionOnProperty(ByVal Propertyuc As Long, ByVal PropertyRelatedSalespeoplecol As clsPropertyRelatedSalespeopleCollection, Optional ByVal DeleteWatchers As Boolean = False) As Boolean
         'Add or update records
@@ -39,6 +39,7 @@ Public Class SYSATRAPropertyRelatedSalespeople
         Next
 
         dalabook = Nothing
+        Return True
     End Function
 
     
