@@ -20,8 +20,8 @@ Public Class SYSATRARelatedContact
 
     ''' <summary>
     ''' Replaces the property's related contacts with the collection given; an empty collection
-    ''' leaves none. A maincontactuc of 0 skips the sync to the contact's own list. No Return is
-    ''' reached, so the result is False.
+    ''' leaves none. A maincontactuc of 0 skips the sync to the contact's own list. Returns True
+    ''' once the save completes.
     ''' </summary>
     Public Function SaveRelatedContactCollectionOnProperty(ByVal Propertyuc As Long, ByVal RelatedContactcol As clsRelatedContactCollection, ByVal maincontactuc As Long) As Boolean
         'Add or update records
@@ -42,6 +42,7 @@ Public Class SYSATRARelatedContact
 
 
         dalabook = Nothing
+        Return True
     End Function
 
 #Region "Compatibility with Rel Contacts in contacts page"
