@@ -283,6 +283,8 @@ Public Class SYSATRARentRoll
 
         Next rentroll
 
+        Return True
+
     End Function
 
     ''' <summary>
