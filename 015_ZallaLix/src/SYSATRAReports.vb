@@ -102,7 +102,7 @@ Public Class SYSATRAReports
         ' The _Teams procedures are used only when teams are enabled and filtering by teams is
         ' also on. Only report types 1, 2 and 3 are mapped, and the fill below branches on the
         ' same three values.
-        If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) Then
+        If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) AndAlso FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
             If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 If reporttype = 1 Then
                     SQL = "usp_Crystal_DealByDeal_Teams"
@@ -257,7 +257,7 @@ Public Class SYSATRAReports
         Or pReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyLong _
         Or pReportCriteria.ReportName = clsReportCriteria.eReportNames.eSalespersonSummary _
         Or pReportCriteria.ReportName = clsReportCriteria.eReportNames.eAcquisitionPipeline Or pReportCriteria.ReportName = clsReportCriteria.eReportNames.eStatusSummary Then
-            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) Then
+            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) AndAlso FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                     If pReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyShort Then
                         SQL = "usp_Crystal_Property_TransactionData_Teams"
@@ -366,7 +366,7 @@ Public Class SYSATRAReports
             ' so pOnlyMyDeals and the commission flags have no effect here. This branch admits
             ' only the two residential names, so anything but the short variant means the long
             ' list.
-            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) Then
+            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) AndAlso FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                     If pReportCriteria.ReportName = clsReportCriteria.eReportNames.eResidentialPropertyShort Then
                         SQL = "usp_Crystal_PropertyData_ResidentialListShort_Teams"
@@ -422,7 +422,7 @@ Public Class SYSATRAReports
 
         ElseIf pReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsLong Or pReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsShort Then
             ' Contact lists use the same _Teams selection rule: both team flags must be on.
-            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) Then
+            If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.EnableTeams) AndAlso FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                 If FenriLio.Functions.DataFormat.GetBooleanFromString(Global.ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings.FilterByTeams) Then
                     If pReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsLong Then
                         SQL = "usp_Crystal_GetContactsLong_Teams"
