@@ -112,6 +112,7 @@ Public Class SYSATRAStatusHistory
         For Each statushistory In StatusHistoryCol
             AddStatusHistory(statushistory)
         Next
+        Return True
     End Function
 
 
