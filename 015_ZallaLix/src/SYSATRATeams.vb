@@ -164,6 +164,7 @@ Public Class SYSATRATeams
                 End If
             End If
         Next
+        Return True
     End Function
 
     ''' <summary>
