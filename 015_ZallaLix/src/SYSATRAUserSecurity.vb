@@ -611,6 +611,8 @@ Public Class SYSATRAUserSecurity
         ' The change time is taken from the local clock through Now, not from the database server.
         AddParameter("@LastPasswordChange", SqlDbType.DateTime, 8, Now)
         ExecuteStoredProcedure()
+
+        Return True
     End Function
 
     Public Function UpdateUser(ByVal UserID As String, ByVal Password As String, ByVal UserGroup As String, _
