@@ -73,6 +73,7 @@ Public Class clsAddressBookProfileBuyerCommercial
                 Me.Calcs = sub_base.Calcs
                 Me.InvestmentTypeUC_FK = sub_base.InvestmentTypeUC_FK
                 Me.MinCashOnCash = sub_base.MinCashOnCash
+                Me.MinCapRate = sub_base.MinCapRate
                 Me.UnitsFrom = sub_base.UnitsFrom
                 Me.UnitsTo = sub_base.UnitsTo
             End If
@@ -84,6 +85,7 @@ Public Class clsAddressBookProfileBuyerCommercial
                 Me.Calcs = sub_base.Calcs
                 Me.InvestmentTypeUC_FK = sub_base.InvestmentTypeUC_FK
                 Me.MinCashOnCash = sub_base.MinCashOnCash
+                Me.MinCapRate = sub_base.MinCapRate
                 Me.UnitsFrom = sub_base.UnitsFrom
                 Me.UnitsTo = sub_base.UnitsTo
             End If
