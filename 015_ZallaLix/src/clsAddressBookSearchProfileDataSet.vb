@@ -338,6 +338,7 @@ Public Class clsAddressBookSearchProfileBuyerCommercial : Inherits clsAddressBoo
 
                 tmp = CType(base, clsAddressBookSearchProfileBuyerCommercial)
                 Me.InvestmentTypeUC_FK = tmp.InvestmentTypeUC_FK
+                Me.CapRate = tmp.CapRate
                 Me.CashOnCash = tmp.CashOnCash
 
                 'commercial only
@@ -349,6 +350,7 @@ Public Class clsAddressBookSearchProfileBuyerCommercial : Inherits clsAddressBoo
 
                 tmp = CType(base, clsAddressBookSearchProfileInvestorCommercial)
                 Me.InvestmentTypeUC_FK = tmp.InvestmentTypeUC_FK
+                Me.CapRate = tmp.CapRate
                 Me.CashOnCash = tmp.CashOnCash
 
                 'commercial only
