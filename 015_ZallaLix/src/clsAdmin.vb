@@ -163,6 +163,7 @@ Public Class clsAdmin
 
 
 
+        Me.TeamSettings = Nothing
         Me.TeamSettings = da.GetAdminTeamSettings()
 
         ' The only value ever assigned here is True, so the result does not report whether the
@@ -402,6 +403,7 @@ Public Class clsAdmin
             HideUnapprovedDeals = oAdmin.HideUnapprovedDeals
 
             LeasingAutoStatusOfferReceived = oAdmin.LeasingAutoStatusOfferReceived
+            LeasingAutoStatusOfferSelected = oAdmin.LeasingAutoStatusOfferSelected
 
             ShowSetup = oAdmin.ShowSetup
             SendApprovalEmails = oAdmin.SendApprovalEmails
@@ -576,12 +578,15 @@ Public Class clsAdmin
             ' The plain value must be kept before the next line, because the encrypted form
             ' replaces it in the same property. The update reads the password from Me.
             strPassword = UserPassword
-            UserPassword = oCrypto.Encrypt(UserPassword)
-            blnReturn = da.UpdateAdminEmailSettings(Me)
-            ' Restoring here keeps later uses of this object, including a second save, working
-            ' from the plain text. Saving twice without this restore would encrypt already
-            ' encrypted text.
-            UserPassword = strPassword
+            Try
+                UserPassword = oCrypto.Encrypt(UserPassword)
+                blnReturn = da.UpdateAdminEmailSettings(Me)
+            Finally
+                ' Restoring here keeps later uses of this object, including a second save, working
+                ' from the plain text. Saving twice without this restore would encrypt already
+                ' encrypted text.
+                UserPassword = strPassword
+            End Try
 
             Return blnReturn
         End Function
@@ -784,6 +789,7 @@ Public Class clsAdmin
             oAdmin = da.GetAdminPropertySettings
 
             PropertyUnitsVisibleOnMainScreen = oAdmin.PropertyUnitsVisibleOnMainScreen
+            AddRentRollTenantToAddressBook = oAdmin.AddRentRollTenantToAddressBook
 
             oAdmin = Nothing
             da = Nothing
@@ -838,6 +844,7 @@ Public Class clsAdmin
             oAdmin = da.GetAdminDocumentSettings
 
             PromptToChooseLocation = oAdmin.PromptToChooseLocation
+            LoadDocumentsGridBySearch = oAdmin.LoadDocumentsGridBySearch
 
             oAdmin = Nothing
             da = Nothing
@@ -903,6 +910,8 @@ Public Class clsAdmin
             oAdmin = da.GetAdminTeamSettings
 
             EnableTeams = oAdmin.EnableTeams
+            FilterByTeams = oAdmin.FilterByTeams
+            AllowManyTeams = oAdmin.AllowManyTeams
 
             oAdmin = Nothing
             da = Nothing
