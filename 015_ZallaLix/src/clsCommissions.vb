@@ -66,20 +66,23 @@ Public Class clsCommissions
         End Set
     End Property
 
-    Private m_CommissionBusinessAmount As Integer
+    Private m_CommissionBusinessAmount As Decimal
     ''' <summary>
-    ''' Exposed as a string but kept as an Integer, so any fraction is lost on the way in.
+    ''' Exposed as a string but kept as a Decimal, so cents are kept on the way in.
     ''' </summary>
     Public Property CommissionBusinessAmount() As String
         Get
-            ' Returns whole numbers only, such as "1251". Returns "0" before any value is set.
+            ' Returns the stored amount, such as "1250.60". Returns "0" before any value is set.
             Return CStr(m_CommissionBusinessAmount)
         End Get
         Set(ByVal Value As String)
-            ' CInt parses with the current culture and rounds half to even, so "1250.60" becomes
-            ' 1251 and "2.5" becomes 2. Nothing becomes 0. An empty or non-numeric string throws
-            ' InvalidCastException, and values beyond Integer range throw OverflowException.
-            m_CommissionBusinessAmount = CInt(Value)
+            ' CDec parses with the current culture and keeps the fraction. Nothing or an empty
+            ' string becomes 0. A non-numeric string throws InvalidCastException.
+            If String.IsNullOrEmpty(Value) Then
+                m_CommissionBusinessAmount = 0D
+            Else
+                m_CommissionBusinessAmount = CDec(Value)
+            End If
         End Set
     End Property
 
