@@ -93,6 +93,7 @@ Public Class clsProperty
         m_PropertyFinancial = Nothing
         m_RentRollCollection = Nothing
         m_ExpensesCollection = Nothing
+        m_AddIncomeCollection = Nothing
         m_ClosingCostsCollection = Nothing
         m_DealFinancingCollection = Nothing
         m_DealBrokerageCollection = Nothing
