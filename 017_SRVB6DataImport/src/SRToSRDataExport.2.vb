@@ -236,7 +236,7 @@ Partial Public Class SRToSRDataExport
             note.CommissionDateTimeEntered = mdt.Rows(notecnt)("CommissionDateTimeEntered") & ""
             note.CommissionDateTimeModified = mdt.Rows(notecnt)("CommissionDateTimeModified") & ""
             note.CommissionWhoEnteredUserLogin_FK = spec.NewUserLogin
-            If note.CommissionWhoModifiedUserLogin_FK <> "" Then
+            If mdt.Rows(notecnt)("CommissionWhoModifiedUserLogin_FK") & "" <> "" Then
                 note.CommissionWhoModifiedUserLogin_FK = spec.NewUserLogin
             End If
             ' This query switches back to the old database settings once per commission row.
