@@ -320,6 +320,8 @@ Partial Public Class SRToSRDataExport
                     SQLFields = SQLFields & IIf(SQLFields = "", "", ",") & fieldnames(i)
                     If Val(Retby(i)) > 0 Then
                         [RetURN] = Microsoft.VisualBasic.Left(value, Retby(i))
+                    Else
+                        [RetURN] = Val(value)
                     End If
                     ' check for this table/field having custom attributes
                     [RetURN] = GetTableFieldCustomFormatValue(tbl, fieldnames(i), [RetURN])
