@@ -404,7 +404,7 @@ Partial Public Class SRToSRDataExport
         c.Add(r)
     End Sub
 
-    Private Sub FixRentRollCollection(ByVal propertyuc As Long, ByVal c As DAB.clsRentRollCollection, ByVal autoentryfromrr As Boolean)
+    Private Sub FixRentRollCollection(ByVal propertyuc As Long, ByRef c As DAB.clsRentRollCollection, ByVal autoentryfromrr As Boolean)
         ' When rent rolls come from automatic entry, the collection is fetched for the property
         ' instead of remapping each row.
         If autoentryfromrr = True Then
