@@ -729,7 +729,7 @@ Partial Public Class SRVB6DataImport
 
                 ' Screen is compared late-bound against numbers. A value of 1 maps to property and
                 ' 2 to people, and any other value leaves DocTemplateTableUC_FK unset.
-                Dim screentablename As Object = dt.Rows(i).Item("Screen") & ""
+                Dim screentablename As Object = Val(dt.Rows(i).Item("Screen") & "")
                 If screentablename = 1 Then
                     SRDocTemplate.DocTemplateTableUC_FK = eTables.ePropertyTable
                 ElseIf screentablename = 2 Then
