@@ -55,21 +55,21 @@ Partial Public Class SRVB6DataImport
         Commissions.CommissionTableUC_FK = TableUC
         Commissions.CommissionRecordUC_FK = RecordUC
         Dim prc As Double
-        ' When the amount is zero or negative, the ratio falls back to 1, so the business amount
-        ' stays equal to LoanAmount.
-        If Amount > 0 Then
-            ' For example, with LoanAmount 500000 and an amount of 400000, prc is 1.25.
-            prc = Val(cdr("LoanAmount") & "") / Amount
+        ' When the amount or LoanAmount is zero or negative, the ratio falls back to 1, so the
+        ' business amount stays equal to LoanAmount.
+        If Amount > 0 AndAlso Val(cdr("LoanAmount") & "") > 0 Then
+            ' For example, with LoanAmount 500000 and an amount of 400000, prc is 0.8.
+            prc = Amount / Val(cdr("LoanAmount") & "")
         Else
             prc = 1
         End If
-        ' Continuing the example, 1.25 * 500000 gives a business amount of 625000.
-        Commissions.CommissionBusinessAmount = (prc * cdr("LoanAmount")) & ""
+        ' Continuing the example, 0.8 * 500000 gives a business amount of 400000.
+        Commissions.CommissionBusinessAmount = (prc * Val(cdr("LoanAmount") & "")) & ""
         Commissions.CommissionFeePercent = cdr("FeePercent") & ""
         ' A blank, negative or near-zero percent is stored as 0, so CDbl on the next line always
         ' gets a number.
         If Val(Commissions.CommissionFeePercent) < 0.00001 Then Commissions.CommissionFeePercent = 0
-        ' For example, a fee percent of 2 on 625000 gives 12500.
+        ' For example, a fee percent of 2 on 400000 gives 8000.
         Commissions.CommissionFeeDollar = CDbl(Commissions.CommissionFeePercent) / 100 * CDbl(Commissions.CommissionBusinessAmount)
         Commissions.CommissionDateTimeEntered = cdr("DateTimeEntered") & ""
         Commissions.CommissionWhoEnteredUserLogin_FK = cdr("WhoEntered") & ""
@@ -221,6 +221,7 @@ Partial Public Class SRVB6DataImport
         End If
         Dim bal As New SRBusinessLogic.SRBLStatusHistory
         sql = "DELETE FROM tblStatusHistory WHERE StatusHistoryDealUC_FK=" & dealid
+        If dealid <> 0 Then ExecuteSQLNet(sql)
         sql = "SELECT * FROM StatusChanges WHERE PropertyID=" & oldpropertyid
         Dim dt As DataTable = GetDataTable(sql)
         Dim sh As ZallaLix.clsStatusHistory
