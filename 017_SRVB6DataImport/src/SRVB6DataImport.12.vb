@@ -64,7 +64,7 @@ Partial Public Class SRVB6DataImport
         End If
 
         'Get all records from ApprovalStatusChanges for the property
-        dt = GetDataTable("SELECT * FROM ApprovalStatusChanges WHERE PropertyID=" & oldpropertyid)
+        dt = GetDataTable("SELECT * FROM ApprovalStatusChanges WHERE PropertyID=" & oldpropertyid & " ORDER BY [DateTime]")
         ' On an empty history table this loop does not run, and only the status update below
         ' applies.
         For rownum = 0 To dt.Rows.Count - 1
@@ -87,7 +87,7 @@ Partial Public Class SRVB6DataImport
         'Loop 2: Update the ApprovalStatus flag on the tblDeal table if the deal is still not approved
         If queuecase Then
             ' The deal needs at least one history row here. The row taken as current is the last
-            ' one in whatever order the query returned them.
+            ' one in DateTime order.
             If dt.Rows.Count - 1 >= 0 Then
                 'Update the status with the status from the last row
                 sqlupdatedeal = "UPDATE tblDeal SET ApprovalStatus=" & CLng(GetNewApprovalStatus(Val(dt.Rows(dt.Rows.Count - 1).Item("ApprovalStatusUC") & ""))) & " WHERE DealUC=" & dealuc
@@ -421,6 +421,8 @@ Partial Public Class SRVB6DataImport
                 GetTableUCName = "PropWaterUC"
             Case eLogicalLookupTables.etblPropertyWaterHeat
                 GetTableUCName = "PropWaterHeatUC"
+            Case eLogicalLookupTables.etblState
+                GetTableUCName = "StateUC"
             Case eLogicalLookupTables.etblSalespeopleTypes
                 GetTableUCName = "SalespeopleTypeUC"
             ' The six status kinds share one table and one StatusUC key. They are told apart only
