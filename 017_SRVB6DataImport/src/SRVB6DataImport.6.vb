@@ -181,6 +181,8 @@ Partial Public Class SRVB6DataImport
                         oaddressbook.SaveActivity(newabactivity)
                     End If
 
+                    lead.SaveLead(newlead)
+
                     For k As Integer = 0 To dtLeadAssignmentLog.Rows.Count - 1
                         newleadassignmentlog = New clsLeadAssignmentLog
                         newleadassignmentlog.LeadUC_FK = newlead.LeadUC
@@ -206,9 +208,9 @@ Partial Public Class SRVB6DataImport
                     ' With no log rows, the lead is unassigned and has no user.
                     newlead.LeadAssignmentStatusUC = eLeadAssignmentStatuses.eUnassigned
                     newlead.LeadUserID_FK = ""
+                    lead.SaveLead(newlead)
                 End If
 
-                lead.SaveLead(newlead)
 
                 srnetid = newcontact.UniqueCode
                 newcontact.Dispose()
