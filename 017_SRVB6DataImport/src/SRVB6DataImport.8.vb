@@ -26,10 +26,9 @@ Partial Public Class SRVB6DataImport
                         ' Example: app = 1 gives "Office Unit-1".
                         pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Unit", 30)), Apostrophe(Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
                         If Val(pc) = 0 Then
-                            ' The new name has no "-n" suffix even when app is above zero. At most
-                            ' 25 characters of str are kept, so "str Unit" stays within 30
-                            ' characters.
-                            pc = AddPropertyClassification(Left(str, 25) & " Unit", ensureisunit)
+                            ' The new name is the candidate just looked up, with its "-n" suffix
+                            ' when app is above zero, so it stays within 30 characters.
+                            pc = AddPropertyClassification(IIf(app = 0, Left(str & " Unit", 30), Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app), ensureisunit)
                             Exit Do
                         Else
                             ' The same name is looked up again, this time restricted to units, to
@@ -50,7 +49,7 @@ Partial Public Class SRVB6DataImport
                         ' Multi-Unit".
                         pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Multi-Unit", 30)), Apostrophe(Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
                         If Val(pc) = 0 Then
-                            pc = AddPropertyClassification(Left(str, 25) & " Multi-Unit", ensureisunit)
+                            pc = AddPropertyClassification(IIf(app = 0, Left(str & " Multi-Unit", 30), Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app), ensureisunit)
                             Exit Do
                         Else
                             pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationIsUnit=0 AND PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Multi-Unit", 30)), Apostrophe(Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
@@ -192,9 +191,9 @@ Partial Public Class SRVB6DataImport
                 clsdea.DealLeasingOfferAnnual = dtrents.Rows(j).Item("AnnualRent") & ""
                 clsdea.DealLeasingOfferAnnualEscalation = dtrents.Rows(j).Item("AnnualEscalationDollars") & ""
                 clsdea.DealLeasingOfferAnnualEscalationPct = dtrents.Rows(j).Item("AnnualEscalationPercent") & ""
-                ' The renter code is converted to Long when the function is called, so the column
-                ' should hold a number.
-                clsdea.DealLeasingOfferOnBehalfOfUC_FK = GetSRNetIDFromRenterUC(dtrents.Rows(j).Item("RenterUC") & "")
+                ' The renter code is read with Val before the function is called, so an empty
+                ' column gives 0.
+                clsdea.DealLeasingOfferOnBehalfOfUC_FK = GetSRNetIDFromRenterUC(Val(dtrents.Rows(j).Item("RenterUC") & ""))
                 clsdea.DealLeasingOfferStartDate = dtrents.Rows(j).Item("LeaseStartDate") & ""
                 clsdea.DealLeasingOfferEndDate = dtrents.Rows(j).Item("LeaseEndDate") & ""
                 clsdea.DealLeasingOfferDeleted = dtrents.Rows(j).Item("Deleted") & ""
