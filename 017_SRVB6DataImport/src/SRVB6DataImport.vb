@@ -58,9 +58,7 @@ Partial Public Class SRVB6DataImport
         docfull = FenriLio.Functions.Document.GetDocumentNameWExtFromPath(spec.DBPath)
         Dim docbase As String
 
-        ' The name is made unique only when the backup folder differs from the source folder.
-        ' Otherwise docfull keeps the source file's own name.
-        If spec.sourcefilebackuppath <> docdir Then
+        ' The backup name is always made unique, also when the backup folder is the source folder.
 
 
             ' InStr finds the first dot, so a name like a.b.mdb gives base "a" and extension
@@ -73,6 +71,7 @@ Partial Public Class SRVB6DataImport
 
             ' Appends -1, -2 and so on until the backup name is free, so an earlier backup is
             ' never overwritten. For example, if data.mdb exists, the copy becomes data-1.mdb.
+            i = 0
             While FenriLio.Functions.Document.FileExists(spec.sourcefilebackuppath & "\" & docbase & IIf(i = 0, "", "-" & CStr(i)) & "." & docbaseext)
                 i = i + 1
             End While
@@ -80,7 +79,6 @@ Partial Public Class SRVB6DataImport
             'set the new file name
             docfull = docbase & IIf(i = 0, "", "-" & CStr(i)) & "." & docbaseext
 
-        End If
         'Copy file to raw data storage
         NewFileName = spec.sourcefilebackuppath & "\" & docfull
         TheDrive = FenriLio.Functions.Document.GetDirFromFullPath(spec.DBPath)
@@ -93,6 +91,7 @@ Partial Public Class SRVB6DataImport
         ' Clears any earlier cancel request so it doesn't carry over into this import.
         ResetProcessing()
         cn = New OleDbConnection(cnStr)
+        Try
         cn.Open()
         RaiseEvent InitializedImport()
 
@@ -110,7 +109,7 @@ Partial Public Class SRVB6DataImport
             ' fails.
             seq.SaveRealEstateMDBImport(imp)
 
-            totalnumbersteps = 12
+            totalnumbersteps = 13
             currentstepnumber = 1
             PrepareDBForImport()
 
@@ -163,6 +162,9 @@ Partial Public Class SRVB6DataImport
                 ImportRealEstateMDB = True
             End If
         End If
+        Finally
+            cn.Close()
+        End Try
 
     End Function
 
