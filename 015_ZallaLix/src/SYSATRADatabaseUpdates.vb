@@ -727,6 +727,7 @@ Public Class SYSATRADatabaseUpdates
             Next
         End If
 
+        objCustAttr.Dispose()
         objCustAttr = Nothing
         objCustomAttribute = Nothing
 
