@@ -347,6 +347,7 @@ Public Class SYSATRACommissionDetails
             CommissionDetails.CommissionUC_FK = CommissionUC
             SaveCommissionDetails(CommissionDetails)
         Next
+        Return True
 
     End Function
 

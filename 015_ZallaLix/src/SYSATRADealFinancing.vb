@@ -227,6 +227,7 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
             dealfinancing.DealFinancingPropertyUC_FK = CStr(Propertyuc)
             If dealfinancing.MarkToSave Then SaveDealFinancing(dealfinancing)
         Next
+        Return True
     End Function
     Public Function GetDealFinancingCollection(ByVal PropertyUC As Long) As clsDealFinancingCollection
         Dim ds As New DataSet

@@ -287,6 +287,7 @@ Public Class SYSATRADealFinancingQuote
             financingquote.DealFinancingQuoteDealFinancingUC_FK = CStr(DealFinancingUC)
             If financingquote.MarkToSave Then SaveDealFinancingQuote(financingquote)
         Next
+        Return True
     End Function
     ''' <summary>
     ''' An empty result yields an empty collection, never Nothing.

@@ -285,6 +285,7 @@ Public Class SYSATRADealLeasing
                 SaveDealLeasing(DealLeasing)
             End If
         Next
+        Return True
 
     End Function
 

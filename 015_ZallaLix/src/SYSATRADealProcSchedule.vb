@@ -307,6 +307,7 @@ Public Class SYSATRADealProcSchedule
                 SaveDealProcSchedule(p)
             End If
         Next
+        Return True
     End Function
     ''' <summary>
     ''' Removes the stored entries of a deal record whose keys are not in the collection. The record
