@@ -35,7 +35,7 @@ Public Class SRBLDealFinancingQuote
                 End If
                 ' The stored values must be read before the save on the next step overwrites them,
                 ' or there is nothing to compare against.
-                If financingquote.DealFinancingQuoteUC <> "0" Then
+                If Val(financingquote.DealFinancingQuoteUC) <> 0 Then
                     oldquote = objDealFinancingQuote.GetDealFinancingQuote(CLng(financingquote.DealFinancingQuoteUC))
                 End If
             End If

@@ -21,7 +21,7 @@ Public Class SRBLDealLeasingOffer
                 ' The stored offer must be read before the save overwrites it. An offer whose
                 ' UC is "0" has no stored copy, so the empty clsDealLeasingOffer stays as the
                 ' old side.
-                If dealleasingoffer.DealLeasingOfferUC <> "0" Then
+                If Val(dealleasingoffer.DealLeasingOfferUC) <> 0 Then
                     oldoffer = objDealLeasingOffer.GetDealLeasingOffer(CLng(dealleasingoffer.DealLeasingOfferUC))
                 End If
             End If

@@ -67,7 +67,7 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
 
         ' This returns 0 when no financing row exists, so a new deal with a nonzero status always
         ' gets a history entry.
-        Dim intOldStatusUC As Integer = Me.GetDealFinancingCurrentStatusUC(financingdeal.DealFinancingUC)
+        Dim intOldStatusUC As Integer = Me.GetDealFinancingCurrentStatusUC(CLng(Val(financingdeal.DealFinancingUC)))
 
         'set the dealffc fk in the deal object
         financingdeal.DealFinancingDealUC_FK = objDeal.SaveDeal(financingdeal)

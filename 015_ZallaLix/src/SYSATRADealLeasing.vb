@@ -73,7 +73,7 @@ Public Class SYSATRADealLeasing
         ' Read the stored status before anything is saved, so the check below compares against
         ' the value in the database. A new deal matches no row, so this gives 0, and any
         ' nonzero status then goes into the history.
-        oldstatus = CInt(GetDealLeasingCurrentStatusUC(CLng(dealleasing.DealLeasingUC)))
+        oldstatus = CInt(GetDealLeasingCurrentStatusUC(CLng(Val(dealleasing.DealLeasingUC))))
 
         ' The base deal is saved first because its key is written into the leasing row's
         ' DealLeasingDealUC_FK and into the status history below.
