@@ -119,6 +119,7 @@ Public Class SRBLDealFinancingQuote
         QuoteCompareFields(UC, "Spread Rate", oldquote.DealFinancingQuoteSpreadRate, newquote.DealFinancingQuoteSpreadRate, newquote.DealFinancingQuoteWhoModifiedUserLogin_FK, "percent")
         QuoteCompareFields(UC, "Floor Rate", oldquote.DealFinancingQuoteFloorRate, newquote.DealFinancingQuoteFloorRate, newquote.DealFinancingQuoteWhoModifiedUserLogin_FK, "percent")
         QuoteCompareFields(UC, "Cap Rate", oldquote.DealFinancingQuoteCapRate, newquote.DealFinancingQuoteCapRate, newquote.DealFinancingQuoteWhoModifiedUserLogin_FK, "percent")
+        objABDA.Dispose()
 
     End Function
     ''' <summary>

@@ -74,6 +74,7 @@ Public Class SRBLDealLeasingOffer
             OfferCompareFields(UC, "Annual Escalation", oldoffer.DealLeasingOfferAnnualEscalation, newoffer.DealLeasingOfferAnnualEscalation, newoffer.DealLeasingOfferWhoModifiedUserLogin_FK, "currency")
             OfferCompareFields(UC, "Annual Escalation %", oldoffer.DealLeasingOfferAnnualEscalationPct, newoffer.DealLeasingOfferAnnualEscalationPct, newoffer.DealLeasingOfferWhoModifiedUserLogin_FK, "decimal")
             OfferCompareFields(UC, "Deposit", oldoffer.DealLeasingOfferDepositRequired, newoffer.DealLeasingOfferDepositRequired, newoffer.DealLeasingOfferWhoModifiedUserLogin_FK, "currency")
+            objab.Dispose()
 
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)

@@ -103,6 +103,8 @@ Public Class SYSATRADealFinancing :Inherits SYSATRABase
         ' Add and Update always return True, so these saves run whatever the result.
         Me.objDealFinancingQuote.SaveDealFinancingQuoteCollection(financingdeal.DealFinancingUC, financingdeal.DealFinancingQuoteCollection)
         Me.objDealProcSchedule.SaveDealProcScheduleCollection(financingdeal.DealFinancingUC, Enums.eDealTypes.eFinancingDeal, financingdeal.DealProcScheduleCollection)
+        _property.Dispose()
+        oStatusHistory.Dispose()
         Return Result
     End Function
     Private Function AddDealFinancing(ByVal financingdeal As clsDealFinancing) As Boolean

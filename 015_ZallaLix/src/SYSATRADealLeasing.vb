@@ -109,6 +109,8 @@ Public Class SYSATRADealLeasing
         objDealLeasingOffer.SaveDealLeasingOfferCollection(CLng(dealleasing.DealLeasingUC), dealleasing.DealLeasingOfferCollection)
         'save the deal procsched
         objDealProcSchedule.SaveDealProcScheduleCollection(CLng(dealleasing.DealLeasingUC), eDealTypes.eLeasingDeal, dealleasing.DealProcScheduleCollection)
+        myAccess.Dispose()
+        mystatusAccess.Dispose()
 
 
     End Function

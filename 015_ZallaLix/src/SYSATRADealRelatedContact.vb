@@ -40,7 +40,7 @@ Public Class SYSATRADealRelatedContact
         For Each dealrelatedcontact In DealRelatedContactcol
             Call AddDealRelatedContact(Dealuc, dealrelatedcontact)
         Next
-        Abook = Nothing
+        Abook.Dispose()
         Return True
     End Function
 

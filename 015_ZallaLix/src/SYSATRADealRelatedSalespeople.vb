@@ -71,7 +71,7 @@ Public Class SYSATRADealRelatedSalespeople
             AddDealRelatedSalespeople(Dealuc, DealRelatedSalespeople)
         Next
 
-        abookda = Nothing
+        abookda.Dispose()
 
         SaveRelatedSalespeopleCollectionOnDeal = True
 
