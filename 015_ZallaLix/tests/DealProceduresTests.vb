@@ -255,6 +255,21 @@ Public Class DealProceduresTests
     End Sub
 
     <Fact>
+    Public Sub FinancingQuoteKeepsItsIndexRateDateLockoutAndTermWhenSavedAgain()
+        Dim quotes As New SYSATRADealFinancingQuote(Company, App)
+        Dim quote As New clsDealFinancingQuote
+        quote.DealFinancingQuoteIndexRateDate = "2024-03-15"
+        quote.DealFinancingQuotePrepaymentLockout = "2"
+        quote.DealFinancingQuoteTermUC_FK = "1"
+        quotes.SaveDealFinancingQuote(quote)
+        quotes.SaveDealFinancingQuote(quotes.GetDealFinancingQuote(CLng(quote.DealFinancingQuoteUC)))
+        Dim saved As clsDealFinancingQuote = quotes.GetDealFinancingQuote(CLng(quote.DealFinancingQuoteUC))
+        Assert.Equal(#3/15/2024#, CDate(saved.DealFinancingQuoteIndexRateDate))
+        Assert.Equal(2D, CDec(saved.DealFinancingQuotePrepaymentLockout))
+        Assert.Equal("1", saved.DealFinancingQuoteTermUC_FK)
+    End Sub
+
+    <Fact>
     Public Sub CommissionWithSplitsIsSavedTotalledChangedAndDeleted()
         Dim broker As Long = ContactProceduresTests.NewContact("Broker, Bea")
         Dim comm As New SYSATRACommissions(Company, App)
