@@ -80,6 +80,7 @@ Public Class clsAddressBookProfileInvestorCommercial
                 Me.Calcs = sub_base.Calcs
                 Me.InvestmentTypeUC_FK = sub_base.InvestmentTypeUC_FK
                 Me.MinCashOnCash = sub_base.MinCashOnCash
+                Me.MinCapRate = sub_base.MinCapRate
                 Me.UnitsFrom = sub_base.UnitsFrom
                 Me.UnitsTo = sub_base.UnitsTo
             End If
@@ -92,6 +93,7 @@ Public Class clsAddressBookProfileInvestorCommercial
                 Me.Calcs = sub_base.Calcs
                 Me.InvestmentTypeUC_FK = sub_base.InvestmentTypeUC_FK
                 Me.MinCashOnCash = sub_base.MinCashOnCash
+                Me.MinCapRate = sub_base.MinCapRate
                 Me.UnitsFrom = sub_base.UnitsFrom
                 Me.UnitsTo = sub_base.UnitsTo
                 Me.AmountToInvest = sub_base.AmountToInvest
