@@ -55,6 +55,7 @@ Public Class clsAddressBookSearchProfileInvestorCommercial
 		If TypeOf Base Is clsAddressBookSearchProfileBuyerCommercial Then
 			With CType(Base, clsAddressBookSearchProfileBuyerCommercial)
 				InvestmentTypeUC_FK = .InvestmentTypeUC_FK
+				CapRate = .CapRate
 				CashOnCash = .CashOnCash
 				Units = .Units
 			End With
@@ -65,6 +66,7 @@ Public Class clsAddressBookSearchProfileInvestorCommercial
 			' values.
 			With CType(Base, clsAddressBookSearchProfileInvestorCommercial)
 				InvestmentTypeUC_FK = .InvestmentTypeUC_FK
+				CapRate = .CapRate
 				CashOnCash = .CashOnCash
 				Units = .Units
 				AmountToInvest = .AmountToInvest
