@@ -311,6 +311,20 @@ Public Class DealProceduresTests
     End Sub
 
     <Fact>
+    Public Sub CommissionKeepsTheCentsOfItsBusinessAmount()
+        Dim comm As New SYSATRACommissions(Company, App)
+        Dim c As New clsCommissions
+        c.CommissionDetailsCollection = New clsCommissionDetailsCollection
+        c.CommissionTableUC_FK = FenriLio.Enums.eTables.eBidTable
+        c.CommissionRecordUC_FK = 987655
+        c.CommissionBusinessAmount = "1250.60"
+        comm.SaveCommission(c)
+        Dim back As clsCommissions = comm.GetCommission(11, 987655)
+        comm.DeleteCommission(back.CommissionUC)
+        Assert.Equal(1250.6D, CDec(back.CommissionBusinessAmount))
+    End Sub
+
+    <Fact>
     Public Sub ApprovalsKeepTheLatestStatus()
         Dim approvals As New SYSATRADealApproval(Company, App)
         For Each status As String In New String() {"1", "2", "3"}
