@@ -37,6 +37,17 @@ Public Class TestDBConnectionTests
         Assert.Equal("Connection to database failed.", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection(False))
     End Sub
 
+    <Fact>
+    Public Sub AsksForNewerDataAccessWhenTheLocalServerIsDownAndNoneIsRegistered()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        LoadStoredSettings("(local)\TalneVio," & port, "TalneVio")
+
+        Assert.Equal("UPDATE MDAC", (New SYSATRABase("TalneVio LLC", "TalneVio")).TestDBConnection())
+    End Sub
+
     ''' <summary>
     ''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the
     ''' installed database.
