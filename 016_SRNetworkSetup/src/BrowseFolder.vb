@@ -24,7 +24,7 @@ Public Class BrowseFolder
             ' Cleared first so that a value from an earlier showing is not returned.
             m_browsedLocation = ""
             frmBrowse.ShowDialog()
-            OpenBrowseFolder = m_browsedLocation
+            OpenBrowseFolder = If(frmBrowse.DialogResult = DialogResult.OK, m_browsedLocation, "")
             If frmBrowse.DialogResult = DialogResult.OK Or DialogResult.Cancel Then
                 frmBrowse.Dispose()
                 Exit Function
