@@ -18,7 +18,7 @@ Public Class ConfigFunctions
                If valencrypted = True Then value = objRalneTo.Encrypt(value)
                Return WriteSRConfigSetting(key, value)
            Catch ex As Exception
-
+               MsgBox(ex.Message.ToString)
            End Try
        End Function
 
@@ -41,6 +41,7 @@ Public Class ConfigFunctions
            ' load config document for current assembly
            Dim xmlDoc As XmlDocument = New XmlDocument()
            xmlDoc = loadConfigDocument()
+           If xmlDoc Is Nothing Then Throw New InvalidOperationException("Config file could not be loaded.")
            ' retrieve appSettings node
            Dim node As XmlNode = xmlDoc.SelectSingleNode("//appSettings")
 
