@@ -27,6 +27,7 @@ Public Class RegistryFunctions
            Finally
                objRalneTo.Dispose()
                objRalneTo = Nothing
+               If Not objFolderKey Is Nothing Then objFolderKey.Close()
                objFolderKey = Nothing
            End Try
        End Function
