@@ -58,6 +58,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rk Is Nothing Then rk.Close()
             rk = Nothing
         End Try
     End Function
@@ -112,6 +113,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rk Is Nothing Then rk.Close()
             rk = Nothing
         End Try
     End Function
@@ -236,6 +238,7 @@ Public Class SRCRegEdit
         Finally
             crypto.Dispose()
             crypto = Nothing
+            If Not rk Is Nothing Then rk.Close()
             rk = Nothing
         End Try
     End Function
