@@ -86,6 +86,36 @@ Public Class SRNetworkSetupTests
                       "folder a third time"}, seen)
     End Sub
 
+    <Fact>
+    Public Sub ClientModeEndsWhenTheUserClosesTheWindowAfterBrowsing()
+        Dim loc As String = Path.Combine(Path.GetTempPath(), "SRNetworkSetupTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(loc)
+        Dim seen As New List(Of String)
+        ' Plays the user: browses to loc and confirms it in the folder dialog, then closes the window (a wrong setup
+        ' would say what loc lacks and ask again, which is then cancelled).
+        RunMode("client", seen,
+            Function(f As Form)
+                If TypeOf f Is BrowseFolder And seen.Count = 0 Then
+                    seen.Add("browse")
+                    f.Controls("txtNetworkLocation").Text = loc
+                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls("btnBrowse"), Button).PerformClick))
+                ElseIf f.Text = "Browse For Folder" Then
+                    seen.Add("folder chosen")
+                    f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                ElseIf TypeOf f Is BrowseFolder And seen.Count = 2 Then
+                    seen.Add("window closed")
+                    f.Close()
+                ElseIf TypeOf f Is BrowseFolder And seen.Count > 2 Then
+                    CType(f.Controls("cmdCancel"), Button).PerformClick()
+                Else
+                    Return False
+                End If
+                Return True
+            End Function)
+
+        Assert.Equal({"browse", "folder chosen", "window closed"}, seen)
+    End Sub
+
     ' Runs a mode while playing its user: answer is handed each open form and says whether it took it; a message
     ' box is read into seen and closed.
     Private Shared Sub RunMode(ByVal mode As String, ByVal seen As List(Of String), ByVal answer As Func(Of Form, Boolean))
