@@ -309,10 +309,12 @@ Partial Public Class SRVB6DataImport
                 ' database supplies it.
                 If fieldarray(i) <> ucname Or usesidentity = False Then
                     insertstr = insertstr & IIf(insertstr = "", "", ",") & fieldarray(i)
-                    ' specificvalue is reassigned only for columns with a positive length.
-                    ' Otherwise it keeps the value it held before this field.
+                    ' A column with no length is numeric and gets the value as a number, as
+                    ' in the lookup above.
                     If Val(lengtharray(i)) > 0 Then
                         specificvalue = Left(value, CInt(lengtharray(i)))
+                    Else
+                        specificvalue = CStr(Val(value))
                     End If
                     specificvalue = GetTableFieldCustomFormatValue(tbl, fieldarray(i), specificvalue)
                     If fieldarray(i) = ucname Then
