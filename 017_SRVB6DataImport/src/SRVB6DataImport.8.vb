@@ -243,7 +243,7 @@ Partial Public Class SRVB6DataImport
             rr.RentRollDateTimeModified = prop.PropertyDateTimeModified
             rr.RentRollWhoEnteredUserLogin_FK = prop.PropertyWhoEnteredUserLogin_FK
             rr.RentRollWhoModifiedUserLogin_FK = prop.PropertyWhoModifiedUserLogin_FK
-            rr.RentRollTenantNameUC_FK = GetSRNetIDFromRenterUC(dt.Rows(i).Item("RenterUC") & "")
+            rr.RentRollTenantNameUC_FK = GetSRNetIDFromRenterUC(Val(dt.Rows(i).Item("RenterUC") & ""))
             rr.MarkToSave = True
             rr.RentRollPropertyUC_FK = prop.PropertyUC
             ' Rent rolls build up on the parent across all leases, and the parent is saved once
