@@ -194,6 +194,13 @@ Public Class AdminProceduresTests
     End Sub
 
     <Fact>
+    Public Sub DealReportRunsWithTeamsOnButNotFilteringByTeams()
+        [Global].PublicVariables.AdminSettings.TeamSettings.EnableTeams = "True"
+        [Global].PublicVariables.AdminSettings.TeamSettings.FilterByTeams = "False"
+        Assert.NotNull((New SYSATRAReports(Company, App)).loadTransShortData("", False, "", True, True, True, True, New clsReportCriteria, 1).Tables("Crystal_DealByDeal"))
+    End Sub
+
+    <Fact>
     Public Sub BackupWritesTheDatabaseToTheFile()
         Dim file As String = Path.Combine(Path.GetTempPath(), "AdminBackup" & Guid.NewGuid.ToString("N") & ".bak")
         Assert.True((New SYSATRAAdmin(Company, App)).BackupDatabase(clsSYSATRAGlobal.DBDatabase, file, clsSYSATRAGlobal.DBDecrytPassword))
