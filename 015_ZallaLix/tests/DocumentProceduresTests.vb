@@ -109,6 +109,19 @@ Public Class DocumentProceduresTests
     End Sub
 
     <Fact>
+    Public Sub EditedPictureKeepsItsUseType()
+        Dim da As New SYSATRADocuments(Company, App)
+        Dim picture As clsDocuments = NewDocument(13, 0, "pictures\front.jpg", "Front")
+        picture.DocumentUseType_FK = "3"
+        Dim uc As Long
+        da.SaveDocument(picture, uc)
+        Dim back As clsDocuments = da.GetDocument(uc, "agent", "")
+        back.DocumentDescription = "Front view"
+        da.SaveDocument(back)
+        Assert.Equal("3", da.GetDocument(uc, "agent", "").DocumentUseType_FK)
+    End Sub
+
+    <Fact>
     Public Sub EmailTemplateIsSavedReadAndChanged()
         Dim da As New SYSATRAEmailTemplates(Company, App)
         Dim t As New clsEmailTemplate
