@@ -12,6 +12,7 @@ Partial Public Class SRVB6DataImport
     Public Function GetPropertyClassificationUC(ByVal str As String, Optional ByVal ensureisunit As Boolean = False, Optional ByVal ensureisparent As Boolean = False) As String
         Dim pc As String
         Dim app As Integer
+        Dim candidate As String
         ' When str is empty nothing is looked up or added, and the result is Nothing.
         If str <> "" Then
             If ensureisunit Then
@@ -24,16 +25,16 @@ Partial Public Class SRVB6DataImport
                         ' Len of an Integer gives its size in bytes, 4, not its digit count, so a
                         ' suffixed candidate is cut to 25 characters before "-n" is added.
                         ' Example: app = 1 gives "Office Unit-1".
-                        pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Unit", 30)), Apostrophe(Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
+                        candidate = IIf(app = 0, Left(str & " Unit", 30), Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app)
+                        pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & Apostrophe(candidate) & "'")
                         If Val(pc) = 0 Then
-                            ' The new name is the candidate just looked up, with its "-n" suffix
-                            ' when app is above zero, so it stays within 30 characters.
-                            pc = AddPropertyClassification(IIf(app = 0, Left(str & " Unit", 30), Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app), ensureisunit)
+                            ' The new name is the candidate just looked up, so it stays within 30 characters.
+                            pc = AddPropertyClassification(candidate, ensureisunit)
                             Exit Do
                         Else
                             ' The same name is looked up again, this time restricted to units, to
                             ' tell whether the row found can be reused.
-                            pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationIsUnit=1 AND PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Unit", 30)), Apostrophe(Left(str & " Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
+                            pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationIsUnit=1 AND PropertyClassificationType='" & Apostrophe(candidate) & "'")
                             If Val(pc) <> 0 Then
                                 Exit Do
                             End If
@@ -47,12 +48,13 @@ Partial Public Class SRVB6DataImport
                     Do
                         ' This mirrors the unit branch but looks for non-unit rows named "str
                         ' Multi-Unit".
-                        pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Multi-Unit", 30)), Apostrophe(Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
+                        candidate = IIf(app = 0, Left(str & " Multi-Unit", 30), Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app)
+                        pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationType='" & Apostrophe(candidate) & "'")
                         If Val(pc) = 0 Then
-                            pc = AddPropertyClassification(IIf(app = 0, Left(str & " Multi-Unit", 30), Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app), ensureisunit)
+                            pc = AddPropertyClassification(candidate, ensureisunit)
                             Exit Do
                         Else
-                            pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationIsUnit=0 AND PropertyClassificationType='" & IIf(app = 0, Apostrophe(Left(str & " Multi-Unit", 30)), Apostrophe(Left(str & " Multi-Unit", 30 - (Len(app) + 1)) & "-" & app)) & "'")
+                            pc = GetDataFromSqlNet("SELECT PropertyClassificationUC FROM tblPropertyClassification WHERE PropertyClassificationIsUnit=0 AND PropertyClassificationType='" & Apostrophe(candidate) & "'")
                             If Val(pc) <> 0 Then
                                 Exit Do
                             End If
