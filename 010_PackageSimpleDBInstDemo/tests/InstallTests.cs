@@ -71,7 +71,7 @@ namespace Package.SimpleDBInstDemo.Tests
 			HashSet<string> contact = ColumnsOf(database, "tblAddressBook");
 			foreach (string table in new[] { "tblABookLocation", "tblABookLocationType", "tblABookEntryType", "tblStatus" })
 				contact.UnionWith(ColumnsOf(database, table));
-			foreach (string column in DataSetColumns("012_SRBusinessLogic/src/TalneVioDataSet.3.Designer.vb"))
+			foreach (string column in DataSetColumns("012_SRBusinessLogic/src/TalneVioDataSet.GetABookAllInfoByEntryType.Designer.vb"))
 				if (!column.StartsWith("MainContact"))
 					Assert.Contains(column, contact);
 
