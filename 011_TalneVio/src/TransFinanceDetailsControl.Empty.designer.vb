@@ -1,4 +1,0 @@
-Partial Class TransFinanceDetailsControl
-    Inherits System.Windows.Forms.UserControl
-
-End Class
