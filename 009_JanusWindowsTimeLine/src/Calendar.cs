@@ -17,7 +17,7 @@ namespace Janus.Windows.TimeLine
 	/// TimeLine client control. 
 	/// </summary>
 	[ToolboxItem(false)]
-	public partial class Calendar : Control, JNSAA, IJanusXmlLayoutsSupport
+	public partial class Calendar : Control, ITimeLineOwner, IJanusXmlLayoutsSupport
 	{
 		#region Private Data
 
@@ -288,7 +288,7 @@ namespace Janus.Windows.TimeLine
 			base.Dispose(disposing);
 		}
 
-		TimeLine JNSAA.TimeLine
+		TimeLine ITimeLineOwner.TimeLine
 		{
 			get
 			{

@@ -18,7 +18,7 @@ namespace Janus.Windows.TimeLine
 		bool Selected { get; }
 	}
 
-	internal interface JNSAA
+	internal interface ITimeLineOwner
 	{
 		TimeLine TimeLine { get; }
 	}
@@ -41,7 +41,7 @@ namespace Janus.Windows.TimeLine
 		void InvalidateWorkingTime();
 	}
 
-	internal interface JNSAL
+	internal interface ITimeLineFieldOwner
 	{
 		TimeLine TimeLine { get; }
 	}

@@ -15,7 +15,7 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// Represents a TimeLine control.
 	/// </summary>
-	public partial class TimeLine : ScrollableBase, JNSAA, IHourRangeOwner, IDropListOwner, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl, IJanusFieldOwner, ITextBoxOwner
+	public partial class TimeLine : ScrollableBase, ITimeLineOwner, IHourRangeOwner, IDropListOwner, ITimeLineFieldOwner, ISupportInitialize, IJanusXmlLayoutsSupport, IJanusControl, IJanusFieldOwner, ITextBoxOwner
 	{
 		private static readonly object EditingItemEvent = new object();
 		private static readonly object ItemEditingCancelledEvent = new object();

@@ -12,7 +12,7 @@ using Janus.Windows.TimeLine.Design;
 
 namespace Janus.Windows.TimeLine
 {
-    public partial class TimeLine : ScrollableBase, JNSAA, IHourRangeOwner, IDropListOwner, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport,
+    public partial class TimeLine : ScrollableBase, ITimeLineOwner, IHourRangeOwner, IDropListOwner, ITimeLineFieldOwner, ISupportInitialize, IJanusXmlLayoutsSupport,
         IJanusControl, IJanusFieldOwner, ITextBoxOwner
     {
 

@@ -21,7 +21,7 @@ namespace Janus.Windows.TimeLine
 	/// <summary>
 	/// A TimeLine control
 	/// </summary>
-	public partial class TimeLine : ScrollableBase, JNSAA, IHourRangeOwner, IDropListOwner, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+	public partial class TimeLine : ScrollableBase, ITimeLineOwner, IHourRangeOwner, IDropListOwner, ITimeLineFieldOwner, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
 	{
 		#region Public Properties
 

@@ -14,7 +14,7 @@ namespace Janus.Windows.TimeLine
 	/// Represents a control that allows its users to view scheduling activity over a period of time.
 	/// The component offers extensive appearance, formatting and data-binding capabilities.
 	/// </summary>
-	public partial class TimeLine : Janus.Windows.TimeLine.ScrollableBase, JNSAA, IHourRangeOwner, IDropListOwner, JNSAL, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
+	public partial class TimeLine : Janus.Windows.TimeLine.ScrollableBase, ITimeLineOwner, IHourRangeOwner, IDropListOwner, ITimeLineFieldOwner, ISupportInitialize, IJanusXmlLayoutsSupport, Janus.Windows.Common.IJanusControl, Janus.Windows.Common.IJanusFieldOwner, Janus.Windows.Common.ITextBoxOwner
 	{		
 		#region Internal methods
 		/// <summary>

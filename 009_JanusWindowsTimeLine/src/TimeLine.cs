@@ -20,10 +20,10 @@ namespace Janus.Windows.TimeLine
     [LicenseProvider(typeof(TimeLineLicenseProvider))]
     public partial class TimeLine :
         ScrollableBase,
-        JNSAA,
+        ITimeLineOwner,
         IHourRangeOwner,
         IDropListOwner,
-        JNSAL,
+        ITimeLineFieldOwner,
         ISupportInitialize,
         IJanusXmlLayoutsSupport,
         IJanusControl,
@@ -1035,7 +1035,7 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        TimeLine JNSAL.TimeLine
+        TimeLine ITimeLineFieldOwner.TimeLine
         {
             get
             {
@@ -1048,7 +1048,7 @@ namespace Janus.Windows.TimeLine
             return new PopupCalendar(this);
         }
 
-        TimeLine JNSAA.TimeLine
+        TimeLine ITimeLineOwner.TimeLine
         {
             get
             {

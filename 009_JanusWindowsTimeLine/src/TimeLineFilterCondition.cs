@@ -134,7 +134,7 @@ namespace Janus.Windows.TimeLine
         /// <summary>
         /// Object to which this condition is applied.
         /// </summary>
-        internal JNSAA owner;
+        internal ITimeLineOwner owner;
 
         /// <summary>
         /// Message used when a condition in use is modified.

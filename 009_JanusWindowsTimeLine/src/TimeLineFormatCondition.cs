@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
     /// <summary>
     /// Represents a condition used to apply a format style to the items of a <see cref="TimeLine"/>.
     /// </summary>
-    public class TimeLineFormatCondition : JNSAA, ICloneable, IJanusXmlLayoutsSupport, JNSAL, IJanusFormatCondition
+    public class TimeLineFormatCondition : ITimeLineOwner, ICloneable, IJanusXmlLayoutsSupport, ITimeLineFieldOwner, IJanusFormatCondition
     {
         string IJanusXmlLayoutsSupport.Identifier { get { return innerKey; } }
 

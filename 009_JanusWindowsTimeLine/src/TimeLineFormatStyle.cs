@@ -122,7 +122,7 @@ namespace Janus.Windows.TimeLine
             Reset();
         }
 
-        internal TimeLineFormatStyle(JNSAA owner, PredefinedStyle predefinedStyle)
+        internal TimeLineFormatStyle(ITimeLineOwner owner, PredefinedStyle predefinedStyle)
         {
             this.owner = owner;
             this.predefinedStyle = predefinedStyle;
@@ -159,7 +159,7 @@ namespace Janus.Windows.TimeLine
         private TriState fontUnderline;
         private TriState fontStrikeout;
         private PredefinedStyle predefinedStyle;
-        internal JNSAA owner;
+        internal ITimeLineOwner owner;
 
         private string key = "";
 

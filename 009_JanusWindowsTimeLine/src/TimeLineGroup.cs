@@ -14,7 +14,7 @@ namespace Janus.Windows.TimeLine
 	/// displaying group header rows. 
 	/// You can change the group header rows UI using the FormatStyle properties.
 	/// </summary>
-	public class TimeLineGroup : ObjectSafeMarshalByRefObject, IJanusXmlLayoutsSupport, IJanusGroup, JNSAA
+	public class TimeLineGroup : ObjectSafeMarshalByRefObject, IJanusXmlLayoutsSupport, IJanusGroup, ITimeLineOwner
 	{
 		/// <summary>
 		/// Set by the owning collection when the group is added and cleared on removal; the

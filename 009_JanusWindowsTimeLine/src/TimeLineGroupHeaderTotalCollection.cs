@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
 	/// a prefix, a suffix and a format; it belongs to at most one
 	/// TimeLineGroupHeaderTotalCollection at a time.
 	/// </summary>
-	public class TimeLineGroupHeaderTotal : IJanusXmlLayoutsSupport, JNSAL, JNSAA, Janus.Windows.Common.IJanusGroupHeaderTotal
+	public class TimeLineGroupHeaderTotal : IJanusXmlLayoutsSupport, ITimeLineFieldOwner, ITimeLineOwner, Janus.Windows.Common.IJanusGroupHeaderTotal
 	{
 		private TimeLineGroupHeaderTotalCollection collection;
 		private TimeLineField field = null;
@@ -344,7 +344,7 @@ namespace Janus.Windows.TimeLine
 	/// Keeps each item's index and collection back reference in step with its position, and redraws
 	/// the timeline after inserts, removals and clears.
 	/// </summary>
-	public class TimeLineGroupHeaderTotalCollection : CollectionBase, IJanusXmlLayoutsSupport, JNSAL
+	public class TimeLineGroupHeaderTotalCollection : CollectionBase, IJanusXmlLayoutsSupport, ITimeLineFieldOwner
 	{
 		internal TimeLine timeLine;
 

@@ -10,7 +10,7 @@ namespace Janus.Windows.TimeLine
 	/// style.
 	/// </summary>
 	[TypeConverter(typeof(HourRangeConverter))]
-	public class TimeLineHourRange : JNSAA, IJanusXmlLayoutsSupport
+	public class TimeLineHourRange : ITimeLineOwner, IJanusXmlLayoutsSupport
 	{
 		private string key;
 		private DayOfWeek dayOfWeek = DayOfWeek.Monday;
@@ -301,7 +301,7 @@ namespace Janus.Windows.TimeLine
 				owner.InvalidateWorkingTime();
 		}
 
-		TimeLine JNSAA.TimeLine
+		TimeLine ITimeLineOwner.TimeLine
 		{
 			get { return (owner == null) ? null : owner.TimeLine; }
 		}

@@ -12,7 +12,7 @@ namespace Janus.Windows.TimeLine
     /// <summary>
     /// Represents an item that has a text, a start- and end time and can be displayed by a <see cref="TimeLine"/>.
     /// </summary>
-    public class TimeLineItem : JNSAA, ITimeLineObject, IJanusXmlLayoutsSupport
+    public class TimeLineItem : ITimeLineOwner, ITimeLineObject, IJanusXmlLayoutsSupport
     {
         private TimeLineFormatStyle formatStyle;
 

@@ -11,7 +11,7 @@ namespace Janus.Windows.TimeLine
     /// <summary>
     /// Defines a stored filter associated to a <see cref="TimeLine"/> control.
     /// </summary>
-    public class TimeLineStoredFilter : JNSAA, IFilterCondition, IJanusXmlLayoutsSupport, IJanusStoredFilter
+    public class TimeLineStoredFilter : ITimeLineOwner, IFilterCondition, IJanusXmlLayoutsSupport, IJanusStoredFilter
     {
         #region IJanusXmlLayoutsSupport Members
 
@@ -232,7 +232,7 @@ namespace Janus.Windows.TimeLine
             }
         }
 
-        TimeLine JNSAA.TimeLine
+        TimeLine ITimeLineOwner.TimeLine
         {
             get
             {

@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine
 				// one that was never read.
 				if (this.formatStyleValue == null)
 				{
-					this.formatStyleValue = new TimeLineFormatStyle((JNSAA) parentRef, PredefinedStyle.None);						
+					this.formatStyleValue = new TimeLineFormatStyle((ITimeLineOwner) parentRef, PredefinedStyle.None);						
 				}
 				return this.formatStyleValue;
 			}

@@ -27,8 +27,8 @@ namespace Janus.Windows.TimeLine.Design
 			        cond = (TimeLineFilterCondition)cond.Clone();
 			    FilterConditionDesigner designerForm = new FilterConditionDesigner();
 			    designerForm.SetValue(cond);
-			    // The cast assumes the edited instance implements JNSAA.
-			    designerForm.SetTimeLine((JNSAA)context.Instance);
+			    // The cast assumes the edited instance implements ITimeLineOwner.
+			    designerForm.SetTimeLine((ITimeLineOwner)context.Instance);
 			    designerForm.Text = context.PropertyDescriptor.Name;
 			    // Shown as its own modal dialog rather than through the editor service.
 			    designerForm.ShowDialog();

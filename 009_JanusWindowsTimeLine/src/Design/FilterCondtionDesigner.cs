@@ -10,7 +10,7 @@ namespace Janus.Windows.TimeLine.Design
 		private TimeLineFilterEditorPanel conditionControl;
 		private System.Windows.Forms.Button btnOk;
 		private System.Windows.Forms.Button btnCancel;
-		private JNSAA m_TimeLineBase;
+		private ITimeLineOwner m_TimeLineBase;
 		private System.ComponentModel.Container components = null;
 
 		internal FilterConditionDesigner()
@@ -113,7 +113,7 @@ namespace Janus.Windows.TimeLine.Design
 		    conditionControl.Filter = value;
 		}
 
-		internal JNSAA GetTimeLine()
+		internal ITimeLineOwner GetTimeLine()
 		{
 		    return m_TimeLineBase;
 		}
@@ -121,7 +121,7 @@ namespace Janus.Windows.TimeLine.Design
 		/// <summary>
 		/// Passing null also clears the timeline in the edit control.
 		/// </summary>
-		internal void SetTimeLine(JNSAA value)
+		internal void SetTimeLine(ITimeLineOwner value)
 		{
 		    m_TimeLineBase = value;
 		    if (m_TimeLineBase != null)
