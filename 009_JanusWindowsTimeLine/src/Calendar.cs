@@ -718,7 +718,7 @@ namespace Janus.Windows.TimeLine
 					monthDropDown.Font = this.Font;
 					
 					// The month list starts at the first day of the pressed month.
-					monthDropDown.t_draggingObject = (object)new DateTime(day.Year, day.Month,1);
+					monthDropDown.t_draggingObject = new DateTime(day.Year, day.Month,1);
 
 					monthDropDown.styles = this.selectedFormatStyle;
 					if ( this.CurrentVisualStyle == VisualStyle.Office2003 )
@@ -1568,7 +1568,7 @@ namespace Janus.Windows.TimeLine
 			}
 			set
 			{
-				if (!Enum.IsDefined(typeof(VisualStyle), (object) value))
+				if (!Enum.IsDefined(typeof(VisualStyle), value))
 				{
 					throw new InvalidEnumArgumentException();
 				}

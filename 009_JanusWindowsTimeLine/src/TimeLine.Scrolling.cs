@@ -916,7 +916,6 @@ namespace Janus.Windows.TimeLine
 
 		/// <summary>
 		/// Depth-first: a node with children is only searched through and is never matched itself.
-		/// The object casts compare references and bypass any == overload.
 		/// </summary>
 		private RowNode FindItemNode(RowNodeCollection itemsFrom, TimeLineItem item)
 		{
@@ -931,7 +930,7 @@ namespace Janus.Windows.TimeLine
 					}
 					return itemResult;
 				}
-				if ((object)itemCurrent.Record == (object)item)
+				if (itemCurrent.Record == item)
 				{
 					return itemCurrent;
 				}

@@ -528,7 +528,7 @@ namespace Janus.Windows.TimeLine
 			set
 			{
 				// Values not defined in GridLineStyle throw before the field changes.
-				if (!Enum.IsDefined(typeof(GridLineStyle), (object) value))
+				if (!Enum.IsDefined(typeof(GridLineStyle), value))
 				{
                     throw new InvalidEnumArgumentException();
 				}

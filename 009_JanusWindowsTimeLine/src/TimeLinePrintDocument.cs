@@ -77,11 +77,11 @@ namespace Janus.Windows.TimeLine
             if (grayShading)
             {
                 brush = style.GetBackColorBrush(bounds);
-                if ((object)brush != null)
+                if (brush != null)
                 {
                     g.FillRectangle(brush, bounds);
                 }
-                if ((object)style.BackgroundImage != null)
+                if (style.BackgroundImage != null)
                 {
                     timeLine.DrawBackgroundImage(g, bounds, style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
                 }
@@ -111,14 +111,14 @@ namespace Janus.Windows.TimeLine
             System.Drawing.Brush brush = null;
             if (grayShading)
             {
-                brush = style.GetBackColorBrush(System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds));
-                if ((object)brush != null)
+                brush = style.GetBackColorBrush(System.Drawing.Rectangle.Ceiling(bounds));
+                if (brush != null)
                 {
                     g.FillRectangle(brush, bounds);
                 }
-                if ((object)style.BackgroundImage != null)
+                if (style.BackgroundImage != null)
                 {
-                    this.TimeLine.DrawBackgroundImage(g, System.Drawing.Rectangle.Ceiling((System.Drawing.RectangleF)bounds), style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
+                    this.TimeLine.DrawBackgroundImage(g, System.Drawing.Rectangle.Ceiling(bounds), style.BackgroundImage, style.BackgroundImageDrawMode, clipBounds);
                 }
             }
             else
@@ -136,7 +136,7 @@ namespace Janus.Windows.TimeLine
                 // In monochrome the style's back colour is set to black before the tier is drawn.
                 style.BackColor = System.Drawing.Color.Black;
             }
-            this.TimeLine.DrawUpperTierLabels(g, tier, date, bounds, format, style, showWeekNumbers, isTopTier, (float)intervalWidth);
+            this.TimeLine.DrawUpperTierLabels(g, tier, date, bounds, format, style, showWeekNumbers, isTopTier, intervalWidth);
             // The line under each tier separates it from the next one.
             g.DrawLine(pen, bounds.Left, bounds.Bottom, bounds.Right - 1, bounds.Bottom);
             format.Dispose();
@@ -150,7 +150,7 @@ namespace Janus.Windows.TimeLine
         private void PaintTimescale(System.Drawing.Graphics g, System.Drawing.Rectangle bounds)
         {
             System.Drawing.Rectangle headerBounds = bounds;
-            headerBounds.Height = ((ScrollableBase)timeLine).Margin + 1;
+            headerBounds.Height = timeLine.Margin + 1;
             System.Drawing.Region oldClip = g.Clip;
             System.Drawing.Region clip = new System.Drawing.Region(new System.Drawing.Rectangle(headerBounds.Left, headerBounds.Top, headerBounds.Width, headerBounds.Height + 1));
             g.Clip = clip;
@@ -201,7 +201,7 @@ namespace Janus.Windows.TimeLine
         protected override void OnBeginPrint(System.Drawing.Printing.PrintEventArgs e)
         {
             base.OnBeginPrint(e);
-            if ((object)timeLine == null)
+            if (timeLine == null)
             {
                 ((System.ComponentModel.CancelEventArgs)e).Cancel = true;
                 return;
@@ -210,7 +210,7 @@ namespace Janus.Windows.TimeLine
             // An empty range is widened to one interval so there is something to print.
             if (StartDate == EndDate)
             {
-                EndDate = StartDate.AddSeconds((double)timeLine.secondsPerPixel);
+                EndDate = StartDate.AddSeconds(timeLine.secondsPerPixel);
             }
             // Resetting the page counter makes the first OnPrintPage paginate again.
             currentPage = 0;
@@ -229,7 +229,7 @@ namespace Janus.Windows.TimeLine
             // the control.
             get
             {
-                if (startDate == System.DateTime.MinValue && (object)timeLine != null)
+                if (startDate == System.DateTime.MinValue && timeLine != null)
                 {
                     return timeLine.FirstDate;
                 }
@@ -385,7 +385,7 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                if ((object)pageHeaderFont == null)
+                if (pageHeaderFont == null)
                 {
                     return System.Windows.Forms.Control.DefaultFont;
                 }
@@ -399,7 +399,7 @@ namespace Janus.Windows.TimeLine
 
         public bool ShouldSerializePageHeaderFont()
         {
-            return !((object)pageHeaderFont == null);
+            return !(pageHeaderFont == null);
         }
 
         public void ResetPageHeaderFont()
@@ -415,7 +415,7 @@ namespace Janus.Windows.TimeLine
         {
             get
             {
-                if ((object)pageFooterFont == null)
+                if (pageFooterFont == null)
                 {
                     return System.Windows.Forms.Control.DefaultFont;
                 }
@@ -429,7 +429,7 @@ namespace Janus.Windows.TimeLine
 
         public bool ShouldSerializePageFooterFont()
         {
-            return !((object)pageFooterFont == null);
+            return !(pageFooterFont == null);
         }
 
         public void ResetPageFooterFont()
@@ -447,7 +447,7 @@ namespace Janus.Windows.TimeLine
             // Without an explicit date, the control's last date is used.
             get
             {
-                if (endDate == System.DateTime.MinValue && (object)timeLine != null)
+                if (endDate == System.DateTime.MinValue && timeLine != null)
                 {
                     return timeLine.LastDate;
                 }
@@ -746,7 +746,7 @@ namespace Janus.Windows.TimeLine
                 CalculateScaleOffset(g);
                 totalPages = 1;
                 // The height left for rows is the page height minus the scale band.
-                int rowsHeight = printBounds.Height - ((ScrollableBase)timeLine).Margin + 1;
+                int rowsHeight = printBounds.Height - timeLine.Margin + 1;
                 rowsPerPage = rowsHeight / rowHeight;
                 // Rounds up so a partial final page of rows is counted.
                 int verticalPages = printedRows.Count / rowsPerPage;
@@ -1130,7 +1130,7 @@ namespace Janus.Windows.TimeLine
         /// </summary>
         public void PrepareDocument()
         {
-            if ((object)timeLine == null)
+            if (timeLine == null)
             {
                 return;
             }
@@ -1168,7 +1168,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            int top = ((ScrollableBase)timeLine).Margin + printBounds.Top + 1;
+            int top = timeLine.Margin + printBounds.Top + 1;
             foreach (TimeLineItem item in printedItems)
             {
                 if (!IsVisibleOnPage(item.Position, item.LaneEnd))
@@ -1257,7 +1257,7 @@ namespace Janus.Windows.TimeLine
                 // rowHeight - 1. The extra pixel after the scale height covers the line under the
                 // scale. For example, a scale 40 high, 3 rows and a rowHeight of 20 give 40 + 1 +
                 // 60 - 2 = 99.
-                bounds.Height = ((ScrollableBase)timeLine).Margin + 1 + rowCount * rowHeight - (rowCount - 1);
+                bounds.Height = timeLine.Margin + 1 + rowCount * rowHeight - (rowCount - 1);
                 System.Drawing.Region clip = new Region(bounds);
                 e.Graphics.Clip = clip;
                 StringFormat format = new StringFormat();
@@ -1291,7 +1291,7 @@ namespace Janus.Windows.TimeLine
                 // Items get their own clip. It starts at the item area's left edge and just below
                 // the scale, so item bars never overdraw the scale or the row headers.
                 int itemsLeft = timeLine.GetItemsAreaLeft(printBounds.Left);
-                clip = new Region(new Rectangle(itemsLeft, ((ScrollableBase)timeLine).Margin + bounds.Top + 1, bounds.Right - itemsLeft, bounds.Height - ((ScrollableBase)timeLine).Margin));
+                clip = new Region(new Rectangle(itemsLeft, timeLine.Margin + bounds.Top + 1, bounds.Right - itemsLeft, bounds.Height - timeLine.Margin));
                 e.Graphics.Clip = clip;
                 PaintItems(e.Graphics, format, printBounds);
                 clip.Dispose();
@@ -1305,7 +1305,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    ((ScrollableBase)timeLine).DrawBorder(e.Graphics, bounds, (HeaderPainter)null, BorderStyle.Flat);
+                    timeLine.DrawBorder(e.Graphics, bounds, null, BorderStyle.Flat);
                 }
                 // Headers and footers draw after the clip is restored. They sit outside
                 // MarginBounds, above the top edge and below the bottom edge, so the chart clip
@@ -1539,7 +1539,7 @@ namespace Janus.Windows.TimeLine
                 // Vertical lines start at the scale offset and step one interval each, so they
                 // line up with the scale.
                 int x = (int)scaleOffset;
-                int top = bounds.Top + ((ScrollableBase)TimeLine).Margin + 1;
+                int top = bounds.Top + TimeLine.Margin + 1;
                 int bottom = bounds.Bottom;
                 for (; x <= bounds.Right; x += intervalWidth)
                 {
@@ -1549,7 +1549,7 @@ namespace Janus.Windows.TimeLine
             if (TimeLine.GridLines == GridLines.Horizontal || timeLine.GridLines == GridLines.Both)
             {
                 int left = bounds.Left;
-                int y = ((ScrollableBase)timeLine).Margin + 1 + bounds.Top;
+                int y = timeLine.Margin + 1 + bounds.Top;
                 int right = bounds.Right;
                 // Horizontal lines step rowHeight - 1 to match the shared row borders.
                 for (; y <= bounds.Bottom; y += rowHeight - 1)
@@ -1576,7 +1576,7 @@ namespace Janus.Windows.TimeLine
             {
                 return;
             }
-            int top = ((ScrollableBase)timeLine).Margin + area.Top + 1;
+            int top = timeLine.Margin + area.Top + 1;
             int rowsTop = top;
             RowInfo previousRow = null;
             TimeLineFormatStyle groupStyle = new TimeLineFormatStyle(PredefinedStyle.GroupRow);
@@ -1738,11 +1738,11 @@ namespace Janus.Windows.TimeLine
                     parentStyle = parentStyle.Override(parentGroup.FormatStyle);
                 }
                 System.Drawing.Brush brush = parentStyle.GetBackColorBrush(fillBounds);
-                if ((object)brush != null)
+                if (brush != null)
                 {
                     g.FillRectangle(brush, indentBounds);
                 }
-                if ((object)parentStyle.BackgroundImage != null)
+                if (parentStyle.BackgroundImage != null)
                 {
                     timeLine.DrawBackgroundImage(g, fillBounds, parentStyle.BackgroundImage, parentStyle.BackgroundImageDrawMode, indentBounds);
                 }
@@ -1758,7 +1758,7 @@ namespace Janus.Windows.TimeLine
             {
                 g.FillRectangle(rowBrush, rowBounds);
             }
-            if ((object)style.BackgroundImage != null)
+            if (style.BackgroundImage != null)
             {
                 timeLine.DrawBackgroundImage(g, rowBounds, style.BackgroundImage, style.BackgroundImageDrawMode, bounds);
             }
@@ -1779,7 +1779,7 @@ namespace Janus.Windows.TimeLine
                 return;
             }
             System.Drawing.Image image = timeLine.GetImageByGroupRow(groupRow);
-            if ((object)image != null)
+            if (image != null)
             {
                 System.Drawing.Size imageSize = image.Size;
                 g.DrawImage(image, imageBounds.X, imageBounds.Y + (imageBounds.Height - imageSize.Height) / 2, imageSize.Width, imageSize.Height);
@@ -1789,7 +1789,7 @@ namespace Janus.Windows.TimeLine
             System.Drawing.Brush textBrush = style.GetForeColorBrush(TimeLine.ForeColor);
             string caption = groupRow.GroupCaption;
             caption = caption.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
-            if (caption.Length > 0 && (object)textBrush != null)
+            if (caption.Length > 0 && textBrush != null)
             {
                 g.DrawString(caption, style.GetStyleFont(timeLine.Font), textBrush, textBounds, stringFormat);
             }
@@ -1884,7 +1884,7 @@ namespace Janus.Windows.TimeLine
                 return;
             }
             System.Drawing.Image image = timeLine.GetImageByGroupRow(groupRow);
-            if ((object)image != null)
+            if (image != null)
             {
                 System.Drawing.Size imageSize = image.Size;
                 contentBounds.Inflate(-4, 0);
@@ -1896,7 +1896,7 @@ namespace Janus.Windows.TimeLine
             System.Drawing.Brush textBrush = style.GetForeColorBrush(timeLine.ForeColor);
             string caption = groupRow.GroupCaption;
             caption = caption.Replace(global::b.a("ᑶᑳ"), global::b.a("ᒉ"));
-            if (caption.Length > 0 && (object)textBrush != null)
+            if (caption.Length > 0 && textBrush != null)
             {
                 g.DrawString(caption, style.GetStyleFont(timeLine.Font), textBrush, textBounds, stringFormat);
             }
@@ -1943,7 +1943,7 @@ namespace Janus.Windows.TimeLine
                     image = Utilities.LoadBitmap(global::b.a("ᓌᓘᓕᓕᓊᓙᓜᓎᓍᒗᓋᓖᓙ"));
                 }
                 // If the image is missing for a header box, nothing is drawn inside.
-                if ((object)image != null)
+                if (image != null)
                 {
                     box.Offset(-1, -1);
                     g.DrawImageUnscaled(image, box);

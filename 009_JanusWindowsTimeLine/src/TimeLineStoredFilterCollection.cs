@@ -169,7 +169,7 @@ namespace Janus.Windows.TimeLine
                 filter = item;
                 // Clears the control's active filter only when a default filter in this collection
                 // is the object currently assigned, and does it once after the loop.
-                if (filter.IsDefault && (object)TimeLine.FilterCondition == (object)filter)
+                if (filter.IsDefault && TimeLine.FilterCondition == filter)
                 {
                     unbindCurrentStoredFilter = true;
                 }
@@ -187,7 +187,7 @@ namespace Janus.Windows.TimeLine
             TimeLineStoredFilter removing = (TimeLineStoredFilter)value;
             // Same rule as OnClear: removing the default filter that is applied also clears the
             // control's filter.
-            if (removing.IsDefault && (object)TimeLine.FilterCondition == (object)removing)
+            if (removing.IsDefault && TimeLine.FilterCondition == removing)
             {
                 TimeLine.FilterCondition = null;
             }
