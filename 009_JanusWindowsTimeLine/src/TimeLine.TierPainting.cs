@@ -22,32 +22,32 @@ namespace Janus.Windows.TimeLine
 		/// by groupIndent pixels. With groupIndent = 20 and Index 2, the row starts 40 px in and the 14x14 glyph
 		/// sits at x + 45.
 		/// </summary>
-		internal void PaintGroupRow(Graphics graphics, Rectangle rectangle, int number, RowInfo jnsq, StringFormat stringFormat, RowInfo jnsq2, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
+		internal void PaintGroupRow(Graphics graphics, Rectangle rectangle, int top, RowInfo row, StringFormat stringFormat, RowInfo previousRow, bool isGroupSelected, VisualStyle visualStyle, TimeLineGroup group, TimeLineFormatStyle formatStyle, Rectangle colClipRectangle)
 		{
-			object collection = jnsq.Node.Item;
-			int num = group.Index;
-			TimeLineGroupRow timeLineGroupRow = jnsq.GroupRow;
+			object value = row.Node.Item;
+			int level = group.Index;
+			TimeLineGroupRow timeLineGroupRow = row.GroupRow;
 			
-			int num2 = rectangle.Left + this.groupIndent * num;
-			Rectangle rect2 = new Rectangle(num2, number, rectangle.Width + 1, this.RowHeight);
-			Rectangle rect3 = new Rectangle(num2 + (this.groupIndent - 14) / 2 + num, number + (this.RowHeight - 14) / 2, 14, 14);
-			jnsq.SetBounds(rect2);
-			jnsq.GroupRowRectangle = rect3;
-			TimeLineFormatStyle formatStyle2 = formatStyle;
+			int left = rectangle.Left + this.groupIndent * level;
+			Rectangle rowBounds = new Rectangle(left, top, rectangle.Width + 1, this.RowHeight);
+			Rectangle expandBounds = new Rectangle(left + (this.groupIndent - 14) / 2 + level, top + (this.RowHeight - 14) / 2, 14, 14);
+			row.SetBounds(rowBounds);
+			row.GroupRowRectangle = expandBounds;
+			TimeLineFormatStyle rowStyle = formatStyle;
 			// Style precedence is base, then group, then row, and the selection style last, so
 			// later styles override earlier ones.
 			if (!group.FormatStyle.HasResourceValues())
 			{
-				formatStyle2 = formatStyle2.Override(group.FormatStyle);
+				rowStyle = rowStyle.Override(group.FormatStyle);
 			}
 			if (!timeLineGroupRow.FormatStyle.HasResourceValues())
 			{
-				formatStyle2 = formatStyle2.Override(timeLineGroupRow.FormatStyle);
+				rowStyle = rowStyle.Override(timeLineGroupRow.FormatStyle);
 			}
 			// Taken before the selection styles are merged, so the expand glyph is drawn without
 			// selection colours.
-			TimeLineFormatStyle timeLineFormatStyle = formatStyle2;
-			if (jnsq.IsSelected)
+			TimeLineFormatStyle glyphStyle = rowStyle;
+			if (row.IsSelected)
 			{
 				// The selection style applies when the control has focus or HideSelection is
 				// Highlight. An unfocused control uses selectedInactiveFormatStyle only with HighlightInactive and
@@ -56,99 +56,99 @@ namespace Janus.Windows.TimeLine
 				{
 					if (this.hideSelection == HideSelection.HighlightInactive)
 					{
-						formatStyle2 = formatStyle2.Override(this.selectedInactiveFormatStyle);
+						rowStyle = rowStyle.Override(this.selectedInactiveFormatStyle);
 					}
 				}
 				else
 				{
-					formatStyle2 = formatStyle2.Override(this.selectedFormatStyle);
+					rowStyle = rowStyle.Override(this.selectedFormatStyle);
 				}
 			}
-			Rectangle rectangle2 = new Rectangle(num2 + this.groupIndent + 5, rect2.Top, rect2.Width - num2 + 1, this.RowHeight);
-			Rectangle rectangle3 = rectangle2;
+			Rectangle textBounds = new Rectangle(left + this.groupIndent + 5, rowBounds.Top, rowBounds.Width - left + 1, this.RowHeight);
+			Rectangle imageBounds = textBounds;
 			Pen pen = null;
 			if (isGroupSelected)
 			{
 				pen = this.dragHelper.GetTabColorPen(visualStyle);
 			}
-			else if (!formatStyle2.BackColorGradient.IsEmpty)
+			else if (!rowStyle.BackColorGradient.IsEmpty)
 			{
-				pen = new Pen(ControlPaint.Dark(formatStyle2.BackColorGradient, 0f));
+				pen = new Pen(ControlPaint.Dark(rowStyle.BackColorGradient, 0f));
 			}
 			else
 			{
-				pen = new Pen(ControlPaint.Dark(formatStyle2.BackColor, 0f));
+				pen = new Pen(ControlPaint.Dark(rowStyle.BackColor, 0f));
 			}
 			// Nested rows paint the indent strip to their left. The brush rectangle spans the full
 			// row width so gradients line up with the row itself.
-			if (num > 0)
+			if (level > 0)
 			{
-				Rectangle rectangle4 = new Rectangle(rectangle.Left, rect2.Top, num2, this.RowHeight);
+				Rectangle indentBounds = new Rectangle(rectangle.Left, rowBounds.Top, left, this.RowHeight);
 				if (!isGroupSelected)
 				{
-					Rectangle rectangle5 = rectangle4;
-					rectangle5.Width = rectangle.Width;
-					TimeLineGroup timescaleCollection = jnsq.Node.Group;
-					TimeLineFormatStyle timeLineFormatStyle2 = formatStyle;
-					if (!timescaleCollection.FormatStyle.IsResourceEmpty())
+					Rectangle fillBounds = indentBounds;
+					fillBounds.Width = rectangle.Width;
+					TimeLineGroup parentGroup = row.Node.Group;
+					TimeLineFormatStyle parentStyle = formatStyle;
+					if (!parentGroup.FormatStyle.IsResourceEmpty())
 					{
-						timeLineFormatStyle2 = timeLineFormatStyle2.Override(timescaleCollection.FormatStyle);
+						parentStyle = parentStyle.Override(parentGroup.FormatStyle);
 					}
-					Brush brush = timeLineFormatStyle2.GetBackColorBrush(rectangle5);
+					Brush brush = parentStyle.GetBackColorBrush(fillBounds);
 					if (brush != null)
 					{
-						graphics.FillRectangle(brush, rectangle4);
+						graphics.FillRectangle(brush, indentBounds);
 					}
-					if (timeLineFormatStyle2.BackgroundImage != null)
+					if (parentStyle.BackgroundImage != null)
 					{
-						this.DrawBackgroundImage(graphics, rectangle5, timeLineFormatStyle2.BackgroundImage, timeLineFormatStyle2.BackgroundImageDrawMode, rectangle4);
+						this.DrawBackgroundImage(graphics, fillBounds, parentStyle.BackgroundImage, parentStyle.BackgroundImageDrawMode, indentBounds);
 					}
-					timeLineFormatStyle2.ResetCache();
+					parentStyle.ResetCache();
 				}
 				else
 				{
-					Rectangle rectangle6 = rectangle4;
-					rectangle6.Width = rectangle.Width;
-					graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rectangle6, visualStyle), rectangle4);
+					Rectangle fillBounds = indentBounds;
+					fillBounds.Width = rectangle.Width;
+					graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(fillBounds, visualStyle), indentBounds);
 				}
 				// Separators go between ancestor indent columns only: none at the left edge (i =
 				// 0), and the row's own left border is drawn at 133.
-				for (int i = num - 1; i > 0; i--)
+				for (int i = level - 1; i > 0; i--)
 				{
-					int num3 = rectangle.Left + i * this.groupIndent;
-					graphics.DrawLine(pen, num3, number, num3, number + this.RowHeight - 1);
+					int lineX = rectangle.Left + i * this.groupIndent;
+					graphics.DrawLine(pen, lineX, top, lineX, top + this.RowHeight - 1);
 				}
 			}
-			if (isGroupSelected && !jnsq.IsSelected)
+			if (isGroupSelected && !row.IsSelected)
 			{
-				graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rect2, visualStyle), rect2);
+				graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(rowBounds, visualStyle), rowBounds);
 			}
 			else
 			{
-				Brush brush = formatStyle2.GetBackColorBrush(rect2);
+				Brush brush = rowStyle.GetBackColorBrush(rowBounds);
 				if (brush != null)
 				{
-					graphics.FillRectangle(brush, rect2);
+					graphics.FillRectangle(brush, rowBounds);
 				}
-				if (formatStyle2.BackgroundImage != null)
+				if (rowStyle.BackgroundImage != null)
 				{
-					this.DrawBackgroundImage(graphics, rect2, formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, colClipRectangle);
+					this.DrawBackgroundImage(graphics, rowBounds, rowStyle.BackgroundImage, rowStyle.BackgroundImageDrawMode, colClipRectangle);
 				}
 			}
-			// The top border is drawn only when jnsq2 is passed; the bottom border is always
+			// The top border is drawn only when previousRow is passed; the bottom border is always
 			// drawn.
-			if (jnsq2 != null)
+			if (previousRow != null)
 			{
-				graphics.DrawLine(pen, rect2.Left, rect2.Top, rect2.Right, rect2.Top);
+				graphics.DrawLine(pen, rowBounds.Left, rowBounds.Top, rowBounds.Right, rowBounds.Top);
 			}
-			graphics.DrawLine(pen, rect2.Left, rect2.Bottom - 1, rect2.Right, rect2.Bottom - 1);
-			if (num > 0)
+			graphics.DrawLine(pen, rowBounds.Left, rowBounds.Bottom - 1, rowBounds.Right, rowBounds.Bottom - 1);
+			if (level > 0)
 			{
-				graphics.DrawLine(pen, rect2.Left, rect2.Top, rect2.Left, rect2.Bottom - 1);
+				graphics.DrawLine(pen, rowBounds.Left, rowBounds.Top, rowBounds.Left, rowBounds.Bottom - 1);
 			}
 			// A negative width stops here, after background and borders but before image, caption
 			// and glyph.
-			if (rect2.Width < 0)
+			if (rowBounds.Width < 0)
 			{
 				return;
 			}
@@ -156,27 +156,27 @@ namespace Janus.Windows.TimeLine
 			if (image != null)
 			{
 				Size size = image.Size;
-				graphics.DrawImage(image, rectangle3.X, rectangle3.Y + (rectangle3.Height - size.Height) / 2, size.Width, size.Height);
+				graphics.DrawImage(image, imageBounds.X, imageBounds.Y + (imageBounds.Height - size.Height) / 2, size.Width, size.Height);
 				// The caption moves right by the image width plus a 2 px gap.
-				rectangle2.X += size.Width + 2;
+				textBounds.X += size.Width + 2;
 			}
-			Font font = formatStyle2.GetStyleFont(this.Font);
-			Brush brush2 = formatStyle2.GetForeColorBrush(this.ForeColor);
-			string text = timeLineGroupRow.GroupCaption;
-			text = text.Replace("&&", "&");
-			if (text.Length > 0 && brush2 != null)
+			Font font = rowStyle.GetStyleFont(this.Font);
+			Brush textBrush = rowStyle.GetForeColorBrush(this.ForeColor);
+			string caption = timeLineGroupRow.GroupCaption;
+			caption = caption.Replace("&&", "&");
+			if (caption.Length > 0 && textBrush != null)
 			{
-				graphics.DrawString(text, formatStyle2.GetStyleFont(this.Font), brush2, rectangle2, stringFormat);
+				graphics.DrawString(caption, rowStyle.GetStyleFont(this.Font), textBrush, textBounds, stringFormat);
 			}
 			// The glyph needs a fore colour, so the control's ForeColor fills in when the style
 			// has none.
-			if (timeLineFormatStyle.ForeColor.IsEmpty)
+			if (glyphStyle.ForeColor.IsEmpty)
 			{
-				timeLineFormatStyle.ForeColor = this.ForeColor;
+				glyphStyle.ForeColor = this.ForeColor;
 			}
-			this.DrawExpanderButton(graphics, rect3, this.appearance, timeLineFormatStyle, visualStyle, jnsq.Expanded, false, isGroupSelected, jnsq.Pressed);
-			formatStyle2.ResetCache();
-			timeLineFormatStyle.ResetCache();
+			this.DrawExpanderButton(graphics, expandBounds, this.appearance, glyphStyle, visualStyle, row.Expanded, false, isGroupSelected, row.Pressed);
+			rowStyle.ResetCache();
+			glyphStyle.ResetCache();
 		}
 		[
 		Description("Specifies which rule is used to determine the first calendar week of the year."),
@@ -348,34 +348,34 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private System.DateTime c(System.DateTime A0)
 		{
-			int num = this.a(A0.DayOfWeek);
-			int num2 = this.b(this.firstDayOfWeek);
-			int num3 = 7;
-			if (num > num2)
+			int dayNumber = this.a(A0.DayOfWeek);
+			int weekStartNumber = this.b(this.firstDayOfWeek);
+			int daysBack = 7;
+			if (dayNumber > weekStartNumber)
 			{
-				num3 = num - num2;
+				daysBack = dayNumber - weekStartNumber;
 			}
-			else if (num == num2)
+			else if (dayNumber == weekStartNumber)
 			{
-				num3 = 0;
+				daysBack = 0;
 			}
 			else
 			{
-				num3 = 7 - (num2 - num);
+				daysBack = 7 - (weekStartNumber - dayNumber);
 			}
-			return A0.Subtract(new System.TimeSpan(num3, 0, 0, 0)).Date;
+			return A0.Subtract(new System.TimeSpan(daysBack, 0, 0, 0)).Date;
 		}
 
 		internal void DrawUpperTierLabels(System.Drawing.Graphics graphics, Timescale timescale, System.DateTime dateTime, System.Drawing.Rectangle rectangle, System.Drawing.StringFormat format, TimeLineFormatStyle formatStyle, bool showWeeks, bool drawNewTimes, float colWidth)
 		{
-			RectangleF empty;
-			float num = (float) rectangle.Left;
-			float num2 = 0.0f;
+			RectangleF labelBounds;
+			float left = (float) rectangle.Left;
+			float right = 0.0f;
 			System.DateTime startTime = dateTime;
 			System.DateTime baseTime = this.Floor(dateTime, timescale.Interval, timescale.Count);
-			System.Drawing.Rectangle zero = System.Drawing.Rectangle.Empty;
+			System.Drawing.Rectangle markerBounds = System.Drawing.Rectangle.Empty;
 			System.DateTime time = baseTime;
-			string s = this.GetUpperTierFormat(timescale);
+			string dateFormat = this.GetUpperTierFormat(timescale);
 			Brush brush = formatStyle.GetForeColorBrush(this.ForeColor);
 			// Seconds covered by one column of width colWidth; this converts time to pixels. Hour,
 			// Count 2, 3600 s per column and colWidth 50 give a 100 px label cell.
@@ -439,8 +439,8 @@ namespace Janus.Windows.TimeLine
 				}
 				// The first cell is measured from dateTime rather than the aligned baseTime, so it
 				// can be shorter than a full interval.
-				float num4 = (float) time.Subtract(startTime).TotalSeconds;
-				num2 = num + (((float) num4) / colDurationSeconds ) * colWidth;
+				float elapsedSeconds = (float) time.Subtract(startTime).TotalSeconds;
+				right = left + (((float) elapsedSeconds) / colDurationSeconds ) * colWidth;
 				string text = "";
 				if (showWeeks)
 				{
@@ -453,45 +453,45 @@ namespace Janus.Windows.TimeLine
 				// string is shown instead.
 				try
 				{
-					text = text + baseTime.ToString(s, System.Windows.Forms.Application.CurrentCulture);
+					text = text + baseTime.ToString(dateFormat, System.Windows.Forms.Application.CurrentCulture);
 				}
 				catch (Exception)
 				{
-					text = text + s;
+					text = text + dateFormat;
 				}
 				float width = graphics.MeasureString(text, timescale.Font, 0, format).Width + 1f;
 				// A label wider than its cell is clipped to the cell and gets no marker. Otherwise
 				// it is moved left when needed so it ends topTierCharWidth pixels before the next boundary.
 				if (width > incrementColWidth)
 				{
-					empty = new RectangleF(num, (float) rectangle.Top, num2 - num, (float) rectangle.Height);
-					zero = System.Drawing.Rectangle.Empty;
+					labelBounds = new RectangleF(left, (float) rectangle.Top, right - left, (float) rectangle.Height);
+					markerBounds = System.Drawing.Rectangle.Empty;
 				}
 				else
 				{
-					if (width >= ((num2 - this.topTierCharWidth) - num))
+					if (width >= ((right - this.topTierCharWidth) - left))
 					{
-						num = (num2 - width) - this.topTierCharWidth;
+						left = (right - width) - this.topTierCharWidth;
 					}
-					empty = new RectangleF(num, (float) rectangle.Top, width, (float) rectangle.Height);
+					labelBounds = new RectangleF(left, (float) rectangle.Top, width, (float) rectangle.Height);
 					// The marker square is half the tier height plus 2, placed right after the
 					// label near the bottom edge.
-					int num7 = (rectangle.Height / 2) + 2;
-					zero = new System.Drawing.Rectangle((int) empty.Right, (rectangle.Bottom - (num7 / 2)) - 4, num7, num7);
+					int markerSize = (rectangle.Height / 2) + 2;
+					markerBounds = new System.Drawing.Rectangle((int) labelBounds.Right, (rectangle.Bottom - (markerSize / 2)) - 4, markerSize, markerSize);
 				}
 				if (brush != null)
 				{
-					graphics.DrawString(text, timescale.Font, brush, empty, format);
+					graphics.DrawString(text, timescale.Font, brush, labelBounds, format);
 				}
-				num = num2;
+				left = right;
 				startTime = time;
 				baseTime = time;
 				if (drawNewTimes && this.dropDownNavigator)
 				{
-					this.ScrollBarStyle.DrawFlatBorder(graphics, zero, formatStyle.GetActualColor(this.ForeColor));
+					this.ScrollBarStyle.DrawFlatBorder(graphics, markerBounds, formatStyle.GetActualColor(this.ForeColor));
 				}
 			}
-			while (num < rectangle.Right);
+			while (left < rectangle.Right);
 		}
 
 		[
@@ -648,32 +648,32 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private RectangleF GetSelectionBounds(Rectangle r)
 		{
-			double num = ((this.DateTimeToPixelX(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
-			double num2 = 0.0;
+			double x = ((this.DateTimeToPixelX(this.minDate, this.selectedRange.Start) - this.visibleStartPixel) * this.intervalWidth) + this.ClientRectangle.Left;
+			double width = 0.0;
 			if (this.BottomTier.Interval == TimeLineInterval.Year)
 			{
-				num2 = (this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * (float) this.intervalWidth;
+				width = (this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * (float) this.intervalWidth;
 				if (this.SelectedRange.End.DayOfYear != this.SelectedRange.Start.DayOfYear)
 				{
-					num2 += (((float) ((this.SelectedRange.End.DayOfYear - this.SelectedRange.Start.DayOfYear) + 1)) / (float) DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(SelectedRange.End.Year)) * (float) this.intervalWidth;				
+					width += (((float) ((this.SelectedRange.End.DayOfYear - this.SelectedRange.Start.DayOfYear) + 1)) / (float) DateTimeFormatInfo.CurrentInfo.Calendar.GetDaysInYear(SelectedRange.End.Year)) * (float) this.intervalWidth;				
 				}
 			}
 			else if (this.BottomTier.Interval == TimeLineInterval.Month)
 			{
-				num2 = ((this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * 12) * (float) this.intervalWidth;
-				num2 += (this.SelectedRange.End.Month - this.SelectedRange.Start.Month) * (float) this.intervalWidth;
+				width = ((this.SelectedRange.End.Year - this.SelectedRange.Start.Year) * 12) * (float) this.intervalWidth;
+				width += (this.SelectedRange.End.Month - this.SelectedRange.Start.Month) * (float) this.intervalWidth;
 				// When the start and end fall on the same day of the month, only whole months
 				// count, with no day fraction.
 				if (this.SelectedRange.End.Day != this.SelectedRange.Start.Day)
 				{
-					num2 += (((this.SelectedRange.End.Day - this.SelectedRange.Start.Day) + 1) / (float) System.DateTime.DaysInMonth(this.SelectedRange.End.Year, this.SelectedRange.End.Month)) * (float) this.intervalWidth;
+					width += (((this.SelectedRange.End.Day - this.SelectedRange.Start.Day) + 1) / (float) System.DateTime.DaysInMonth(this.SelectedRange.End.Year, this.SelectedRange.End.Month)) * (float) this.intervalWidth;
 				}
 			}
 			else
 			{
-				num2 = this.GetSelectedRangeSeconds() / this.secondsPerPixel * this.intervalWidth;
+				width = this.GetSelectedRangeSeconds() / this.secondsPerPixel * this.intervalWidth;
 			}
-			return new RectangleF((float) num, (float) r.Y, (float) num2, (float) r.Height);
+			return new RectangleF((float) x, (float) r.Y, (float) width, (float) r.Height);
 		}
 
 		/// <summary>
@@ -682,17 +682,17 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		internal void PaintUpperTier(Graphics graphics, Timescale timescale, DateTime startDateTime, Rectangle clipRectangle, Rectangle bounds, ThemedArea area, bool drawStartOfTiers, bool drawNewTimes)
 		{
-			StringFormat f = new StringFormat();
-			f.FormatFlags |= StringFormatFlags.NoWrap;
-			f.LineAlignment = StringAlignment.Center;
-			f.Alignment = StringAlignment.Near;
-			f.FormatFlags |= StringFormatFlags.FitBlackBox;
-			f.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
-			bool flag = this.IsAreaThemed(area);
+			StringFormat format = new StringFormat();
+			format.FormatFlags |= StringFormatFlags.NoWrap;
+			format.LineAlignment = StringAlignment.Center;
+			format.Alignment = StringAlignment.Near;
+			format.FormatFlags |= StringFormatFlags.FitBlackBox;
+			format.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
+			bool themed = this.IsAreaThemed(area);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(upperScaleTiersFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(timescale.FormatStyle);
-			Brush ab = null;
-			if (flag)
+			Brush brush = null;
+			if (themed)
 			{
 				// In themed mode only the overlap of bounds and clip is filled, and nothing is
 				// drawn when they do not overlap.
@@ -705,36 +705,36 @@ namespace Janus.Windows.TimeLine
 				// the transparent colour, then reused by later calls.
 				if (this.dragHelper == null)
 				{
-					Bitmap image = new Bitmap(typeof(TimeLine), "upTier.bmp");
-					Bitmap bitmap2 = new Bitmap(typeof(TimeLine), "lowTier.bmp");
-					if (image != null)
+					Bitmap upperImage = new Bitmap(typeof(TimeLine), "upTier.bmp");
+					Bitmap lowerImage = new Bitmap(typeof(TimeLine), "lowTier.bmp");
+					if (upperImage != null)
 					{
-						image.MakeTransparent(Color.Magenta);
+						upperImage.MakeTransparent(Color.Magenta);
 					}
-					if (bitmap2 != null)
+					if (lowerImage != null)
 					{
-						bitmap2.MakeTransparent(Color.Magenta);
+						lowerImage.MakeTransparent(Color.Magenta);
 					}
-					this.dragHelper = new HeaderPainter(image, bitmap2, SystemColors.ControlText);
+					this.dragHelper = new HeaderPainter(upperImage, lowerImage, SystemColors.ControlText);
 				}
 				if (this.GetVisualStyle(area) == VisualStyle.Office2003)
 				{
-					ab = new LinearGradientBrush(clipRectangle, this.dragHelper.tabColor4, this.dragHelper.tabColor5, 90f);
+					brush = new LinearGradientBrush(clipRectangle, this.dragHelper.tabColor4, this.dragHelper.tabColor5, 90f);
 				}
 				else
 				{
-					ab = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.dragHelper.brightColor, this.dragHelper.lightColor, 0.75f), Utilities.BlendColors(dragHelper.lightColor, dragHelper.darkColor, .95f), 90f);
+					brush = new LinearGradientBrush(clipRectangle, Utilities.BlendColors(this.dragHelper.brightColor, this.dragHelper.lightColor, 0.75f), Utilities.BlendColors(dragHelper.lightColor, dragHelper.darkColor, .95f), 90f);
 				}
-				graphics.FillRectangle(ab, rectangle);
-				ab.Dispose();
-				ab = null;
+				graphics.FillRectangle(brush, rectangle);
+				brush.Dispose();
+				brush = null;
 			}
 			else
 			{
-				ab = formatStyle.GetBackColorBrush(System.Drawing.Rectangle.Ceiling(clipRectangle));
-				if (ab != null)
+				brush = formatStyle.GetBackColorBrush(System.Drawing.Rectangle.Ceiling(clipRectangle));
+				if (brush != null)
 				{
-					graphics.FillRectangle(ab, clipRectangle);
+					graphics.FillRectangle(brush, clipRectangle);
 				}
 				if (formatStyle.BackgroundImage != null)
 				{
@@ -747,40 +747,40 @@ namespace Janus.Windows.TimeLine
 			{
 				if (timescale.NewSchedule)
 				{
-					TimeLineFormatStyle formatStyle2 = null;
+					TimeLineFormatStyle selectionStyle = null;
 					if (!base.ContainsFocus && this.hideSelection != HideSelection.Highlight)
 					{
 						if (this.hideSelection == HideSelection.HighlightInactive)
 						{
-							formatStyle2 = formatStyle.Override(this.selectedInactiveFormatStyle);
+							selectionStyle = formatStyle.Override(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
+						selectionStyle = formatStyle.Override(this.selectedFormatStyle);
 					}
-					RectangleF a = this.GetSelectionBounds(clipRectangle);
-					if (formatStyle2 != null)
+					RectangleF selectionBounds = this.GetSelectionBounds(clipRectangle);
+					if (selectionStyle != null)
 					{
-						ab = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
+						brush = selectionStyle.GetBackColorBrush(Rectangle.Ceiling(selectionBounds));
 					}
-					if (ab != null)
+					if (brush != null)
 					{
-						graphics.FillRectangle(ab, a);
+						graphics.FillRectangle(brush, selectionBounds);
 					}
-					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
+					if (selectionStyle != null && selectionStyle.BackgroundImage != null)
 					{
-						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, bounds);
+						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(selectionBounds), selectionStyle.BackgroundImage, selectionStyle.BackgroundImageDrawMode, bounds);
 					}
-					if (formatStyle2 != null)
+					if (selectionStyle != null)
 					{
-						formatStyle2.ResetCache();
+						selectionStyle.ResetCache();
 					}
 				}
 			}
-			this.DrawUpperTierLabels(graphics, timescale, startDateTime, clipRectangle, f, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
+			this.DrawUpperTierLabels(graphics, timescale, startDateTime, clipRectangle, format, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
 			Pen pen = null;
-			if (flag)
+			if (themed)
 			{
 				VisualStyle style = this.GetVisualStyle(area);
 				pen = this.dragHelper.GetTabColorPen(style);
@@ -792,8 +792,8 @@ namespace Janus.Windows.TimeLine
 			graphics.DrawLine(pen, timescale.Bounds.Left, timescale.Bounds.Bottom, timescale.Bounds.Right - 1, timescale.Bounds.Bottom);
 			pen.Dispose();
 			pen = null;
-			f.Dispose();
-			f = null;
+			format.Dispose();
+			format = null;
 			formatStyle.ResetCache();
 		}
 
@@ -807,12 +807,12 @@ namespace Janus.Windows.TimeLine
 				return;
 			}
 			Brush br = null;
-			bool flag = this.IsAreaThemed(ThemedArea.LowerTierScale);
+			bool themed = this.IsAreaThemed(ThemedArea.LowerTierScale);
 			TimeLineFormatStyle formatStyle = new TimeLineFormatStyle(lowerScaleTierFormatStyle, ResolvedAlpha, ResolvedBackColorAlphaMode, ResolvedForeColorAlphaMode);
 			formatStyle = formatStyle.Override(this.BottomTier.FormatStyle);
-			TimeLineFormatStyle formatStyle2 = null;
+			TimeLineFormatStyle selectionStyle = null;
 			VisualStyle style = this.GetVisualStyle(ThemedArea.LowerTierScale);
-			if (flag)
+			if (themed)
 			{
 				if (style == VisualStyle.Office2003)
 				{
@@ -843,35 +843,35 @@ namespace Janus.Windows.TimeLine
 					{
 						if (this.hideSelection == (HideSelection.HighlightInactive))
 						{
-							formatStyle2 = formatStyle.Override(this.selectedInactiveFormatStyle);
+							selectionStyle = formatStyle.Override(this.selectedInactiveFormatStyle);
 						}
 					}
 					else
 					{
-						formatStyle2 = formatStyle.Override(this.selectedFormatStyle);
+						selectionStyle = formatStyle.Override(this.selectedFormatStyle);
 					}
-					RectangleF a = this.GetSelectionBounds(rectangle);
-					if (formatStyle2 != null)
+					RectangleF selectionBounds = this.GetSelectionBounds(rectangle);
+					if (selectionStyle != null)
 					{
-						br = formatStyle2.GetBackColorBrush(Rectangle.Ceiling(a));
+						br = selectionStyle.GetBackColorBrush(Rectangle.Ceiling(selectionBounds));
 					}
 					if (br != null)
 					{
-						graphics.FillRectangle(br, a);
+						graphics.FillRectangle(br, selectionBounds);
 					}
-					if (formatStyle2 != null && formatStyle2.BackgroundImage != null)
+					if (selectionStyle != null && selectionStyle.BackgroundImage != null)
 					{
-						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(a), formatStyle2.BackgroundImage, formatStyle2.BackgroundImageDrawMode, clipRectangle);
+						this.DrawBackgroundImage(graphics, Rectangle.Ceiling(selectionBounds), selectionStyle.BackgroundImage, selectionStyle.BackgroundImageDrawMode, clipRectangle);
 					}
-					if (formatStyle2 != null)
+					if (selectionStyle != null)
 					{
-						formatStyle2.ResetCache();
+						selectionStyle.ResetCache();
 					}
 				}
 			}
 			// Labels and ticks come after the fills so they are not covered.
-			this.DrawLowerTierLabels(graphics, startDateTime, rectangle, colWidth, intervalSeconds, flag, formatStyle);
-			if (flag)
+			this.DrawLowerTierLabels(graphics, startDateTime, rectangle, colWidth, intervalSeconds, themed, formatStyle);
+			if (themed)
 			{
 				// Themed mode adds a light line along the top edge.
 				graphics.DrawLine(SystemPens.ControlLightLight, rectangle.Left, rectangle.Top, rectangle.Right - 1, rectangle.Top);
@@ -1017,16 +1017,16 @@ namespace Janus.Windows.TimeLine
 		}
 		internal void DrawLowerTierLabels(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
 		{
-			Brush brush1 = formatStyle.GetForeColorBrush(this.ForeColor);
-			StringFormat format1 = new StringFormat();
-			format1.FormatFlags |= StringFormatFlags.NoWrap;
-			format1.LineAlignment = StringAlignment.Far;
-			format1.Alignment = StringAlignment.Near;
-			DateTimeFormatInfo info1 = DateTimeFormatInfo.CurrentInfo;
-			RectangleF ef1 = new RectangleF(colWidth, rectangle.Top + 2, (float) intervalSeconds, rectangle.Height - 10);
-			int num1 = (int) colWidth;
-			System.Drawing.Font font1 = this.BottomTier.Font;
-			int num2 = this.BottomTier.Count;
+			Brush brush = formatStyle.GetForeColorBrush(this.ForeColor);
+			StringFormat format = new StringFormat();
+			format.FormatFlags |= StringFormatFlags.NoWrap;
+			format.LineAlignment = StringAlignment.Far;
+			format.Alignment = StringAlignment.Near;
+			DateTimeFormatInfo info = DateTimeFormatInfo.CurrentInfo;
+			RectangleF labelBounds = new RectangleF(colWidth, rectangle.Top + 2, (float) intervalSeconds, rectangle.Height - 10);
+			int x = (int) colWidth;
+			System.Drawing.Font font = this.BottomTier.Font;
+			int count = this.BottomTier.Count;
 			Pen pen = null;
 			VisualStyle style = this.GetVisualStyle(ThemedArea.LowerTierScale);
 			if (drawNewTimes)
@@ -1037,41 +1037,41 @@ namespace Janus.Windows.TimeLine
 			{
 				pen = new Pen(formatStyle.ForeColor);
 			}
-			float y = ef1.Bottom - 1;
-			string text2 = "";
+			float y = labelBounds.Bottom - 1;
+			string label = "";
 			TimeLineInterval timeLineInterval = this.BottomTier.Interval;
-			string text3 = this.GetBottomTierFormat();
+			string dateFormat = this.GetBottomTierFormat();
 			System.DateTime time = this.Floor(startDateTime, this.BottomTier.Interval, this.BottomTier.Count);
-			while (num1 < rectangle.Right)
+			while (x < rectangle.Right)
 			{
 				// A bare "d" format shows only the first letter of the abbreviated day name.
-				if (text3 == "d")
+				if (dateFormat == "d")
 				{
-					text2 = info1.GetAbbreviatedDayName(time.DayOfWeek).Substring(0, 1);
+					label = info.GetAbbreviatedDayName(time.DayOfWeek).Substring(0, 1);
 				}
 				else
 				{
 					try
 					{
-						text2 = time.ToString(text3, info1);
+						label = time.ToString(dateFormat, info);
 					}
 					catch (Exception)
 					{
-						text2 = "<" + this.BottomTier.Interval + ">";
+						label = "<" + this.BottomTier.Interval + ">";
 					}
 				}
 				if (this.showWeekNumbers && (this.BottomTier.Interval == TimeLineInterval.Week))
 				{
 					System.DayOfWeek dayOfWeek = Utilities.ConvertToSystemDayOfWeek(this.FirstDayOfWeek);
-					int weekOfYear = info1.Calendar.GetWeekOfYear(time, this.WeekRule, dayOfWeek);
-					text2 = this.weekText + ' ' + weekOfYear + " - " + text2;
+					int weekOfYear = info.Calendar.GetWeekOfYear(time, this.WeekRule, dayOfWeek);
+					label = this.weekText + ' ' + weekOfYear + " - " + label;
 				}
-				if (brush1 != null)
+				if (brush != null)
 				{
-					graphics.DrawString(text2, font1, brush1, ef1, format1);
+					graphics.DrawString(label, font, brush, labelBounds, format);
 				}
 				// Each tick runs from 2 to 8 px below the bottom of the label rectangle.
-				graphics.DrawLine(pen, num1, y + 2, num1, y + 8);
+				graphics.DrawLine(pen, x, y + 2, x, y + 8);
                 // Month and Year advance by calendar units, so ticks follow the real month and
                 // year lengths rather than a fixed number of seconds.
                 if (this.BottomTier.Interval == TimeLineInterval.Month)
@@ -1088,8 +1088,8 @@ namespace Janus.Windows.TimeLine
                 }
 				// intervalSeconds is added to the x position, so it is the pixel step between
 				// ticks, as is colWidth at 940 for the first x.
-				num1 = num1 + intervalSeconds;
-				ef1.X = num1;
+				x = x + intervalSeconds;
+				labelBounds.X = x;
 			}
 			graphics.DrawLine(pen, rectangle.Left, rectangle.Bottom - 1, rectangle.Right - 1, rectangle.Bottom - 1);
 		}
