@@ -298,23 +298,23 @@ namespace Janus.Windows.TimeLine
             // DateTime.MinValue on an unset range, gives null.
             if ((date >= this.range.Start) && (date <= this.range.End))
             {
-                int num2;
+                int offset;
                 // Within the first day's month a plain day difference is enough; past a month
                 // boundary the whole-day span between the dates is used instead.
                 if (date.Month == this.firstDay.Month)
                 {
-                    num2 = date.Day - this.firstDay.Day;
+                    offset = date.Day - this.firstDay.Day;
                 }
                 else
                 {
-                    DateTime time = date.Date;
-                    DateTime time2 = this.firstDay.Date;
-                    num2 = time.Subtract(time2).Days;
+                    DateTime day = date.Date;
+                    DateTime firstDate = this.firstDay.Date;
+                    offset = day.Subtract(firstDate).Days;
                 }
                 // Offset to grid cell: an offset of 16 days from the first cell gives row 2,
                 // column 2.
-                int i = num2 / 7;
-                int j = num2 % 7;
+                int i = offset / 7;
+                int j = offset % 7;
                 return this.days[i, j];
             }
             return null;
@@ -350,28 +350,28 @@ namespace Janus.Windows.TimeLine
             {
                 return retDate;
             }
-            int num = iCol;
+            int col = iCol;
             // In the first row the month's days lie to the right, so the walk goes right; in later
             // rows they lie to the left, so it goes left.
             if (iRow == 0)
             {
                 while (!retDate.IsValidTime)
                 {
-                    retDate = this.days[iRow, num];
-                    num++;
+                    retDate = this.days[iRow, col];
+                    col++;
                 }
             }
             else
             {
                 while (!retDate.IsValidTime)
                 {
-                    if (num < 0)
+                    if (col < 0)
                     {
                         iRow--;
-                        num = 6;
+                        col = 6;
                     }
-                    retDate = this.days[iRow, num];
-                    num--;
+                    retDate = this.days[iRow, col];
+                    col--;
                 }
             }
             return retDate;

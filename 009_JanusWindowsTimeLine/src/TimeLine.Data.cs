@@ -974,12 +974,12 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                    if ((obj2 == null) || (obj2 == DBNull.Value))
+                    object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
+                    if ((value == null) || (value == DBNull.Value))
                     {
                         return DateTime.MinValue;
                     }
-                    return (DateTime)obj2;
+                    return (DateTime)value;
                 }
                 return DateTime.MinValue;
             }
@@ -1005,13 +1005,13 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                    if ((obj2 == null) || (obj2 == DBNull.Value))
+                    object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
+                    if ((value == null) || (value == DBNull.Value))
                     {
                         return DateTime.MinValue;
                     }
 
-                    return (DateTime)obj2;
+                    return (DateTime)value;
                 }
                 return DateTime.MinValue;
             }
@@ -1040,8 +1040,8 @@ namespace Janus.Windows.TimeLine
                     if (!field.Equals(string.Empty))
                     {
                         PropertyDescriptor property = properties.Find(field, true);
-                        object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                        return obj2.ToString();
+                        object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
+                        return value.ToString();
                     }
                 }
                 return string.Empty;
@@ -1067,8 +1067,8 @@ namespace Janus.Windows.TimeLine
                 if (!field.Equals(string.Empty))
                 {
                     PropertyDescriptor property = properties.Find(field, true);
-                    object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                    return obj2.ToString();
+                    object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
+                    return value.ToString();
                 }
                 return string.Empty;
             }
@@ -1200,8 +1200,8 @@ namespace Janus.Windows.TimeLine
                         PropertyDescriptor property = props.Find(field.DataMember, true);
                         if (property != null)
                         {
-                            object obj2 = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                            return obj2;
+                            object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
+                            return value;
                         }
                         else
                         {

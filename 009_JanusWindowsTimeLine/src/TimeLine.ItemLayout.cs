@@ -1212,32 +1212,32 @@ namespace Janus.Windows.TimeLine
 
 			if (InPlaceEditItem != null && itemEditor != null)
 			{
-				Rectangle rectangle1 = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
+				Rectangle editorBounds = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
 				// The editor's left edge may not enter the row header indent for its level. it and
 				// iu record whether the left or right edge was cut.
-				int num3 = ClientRectangle.Left + groupIndent * editingItem.GroupIndex + 1;
-				if (rectangle1.X < num3)
+				int minLeft = ClientRectangle.Left + groupIndent * editingItem.GroupIndex + 1;
+				if (editorBounds.X < minLeft)
 				{
-					int num4 = num3 - rectangle1.X;
+					int leftCut = minLeft - editorBounds.X;
 					itemEditor.showLeftBorder = false;
-					rectangle1.Width -= num4;
-					rectangle1.X = num3;
+					editorBounds.Width -= leftCut;
+					editorBounds.X = minLeft;
 				}
 				else
 				{
 					itemEditor.showLeftBorder = true;
 				}
-				if (rectangle1.Right > ClientRectangle.Right)
+				if (editorBounds.Right > ClientRectangle.Right)
 				{
-					int num5 = rectangle1.Right - ClientRectangle.Right;
+					int rightCut = editorBounds.Right - ClientRectangle.Right;
 					itemEditor.showRightBorder = false;
-					rectangle1.Width -= num5;
+					editorBounds.Width -= rightCut;
 				}
 				else
 				{
 					itemEditor.showRightBorder = true;
 				}
-				itemEditor.Bounds = rectangle1;
+				itemEditor.Bounds = editorBounds;
 			}
 			itemsLayoutPending = false;
 		}

@@ -311,35 +311,35 @@ namespace Janus.Windows.TimeLine
 			// dataBinding stays true for the whole load and is cleared only at the end.
 			dataBinding = true;
 			PersistenceMode mode = options;
-			bool flag1 = true;
-			bool flag2 = true;
-			bool flag3 = true;
-			bool flag4 = true;
-			bool flag5 = true;
-			bool flag6 = true;
-			bool flag7 = true;
-			bool flag8 = true;
-			bool flag9 = true;
-			bool flag10 = true;
-			bool flag11 = true;
+			bool loadFields = true;
+			bool loadImageList = true;
+			bool loadAppearance = true;
+			bool loadOtherProperties = true;
+			bool loadStoredFilters = true;
+			bool loadFilterCondition = true;
+			bool loadGroupHeaderTotals = true;
+			bool loadDropDownCalendar = true;
+			bool loadFormatConditions = true;
+			bool loadGroups = true;
+			bool loadWorkingHoursSchema = true;
 			// PersistenceMode.None means no filter: every section is loaded.
 			if (mode != PersistenceMode.None)
 			{
-				flag1 = (mode & PersistenceMode.Fields) != PersistenceMode.None;
-				flag2 = (mode & PersistenceMode.InternalImageList) != PersistenceMode.None;
-				flag3 = (mode & PersistenceMode.AppearanceProperties) != PersistenceMode.None;
-				flag4 = (mode & PersistenceMode.OtherProperties) != PersistenceMode.None;
-				flag5 = (mode & PersistenceMode.StoredFilters) != PersistenceMode.None;
-				flag6 = (mode & PersistenceMode.FilterCondition) != PersistenceMode.None;
-				flag7 = (mode & PersistenceMode.GroupHeaderTotals) != PersistenceMode.None;
-				flag9 = (mode & PersistenceMode.FormatConditions) != PersistenceMode.None;
-				flag8 = (mode & PersistenceMode.DropDownCalendar) != PersistenceMode.None;
-				flag10 = (mode & PersistenceMode.Groups) != PersistenceMode.None;
-				flag11 = (mode & PersistenceMode.WorkingHourSchema) != PersistenceMode.None;
+				loadFields = (mode & PersistenceMode.Fields) != PersistenceMode.None;
+				loadImageList = (mode & PersistenceMode.InternalImageList) != PersistenceMode.None;
+				loadAppearance = (mode & PersistenceMode.AppearanceProperties) != PersistenceMode.None;
+				loadOtherProperties = (mode & PersistenceMode.OtherProperties) != PersistenceMode.None;
+				loadStoredFilters = (mode & PersistenceMode.StoredFilters) != PersistenceMode.None;
+				loadFilterCondition = (mode & PersistenceMode.FilterCondition) != PersistenceMode.None;
+				loadGroupHeaderTotals = (mode & PersistenceMode.GroupHeaderTotals) != PersistenceMode.None;
+				loadFormatConditions = (mode & PersistenceMode.FormatConditions) != PersistenceMode.None;
+				loadDropDownCalendar = (mode & PersistenceMode.DropDownCalendar) != PersistenceMode.None;
+				loadGroups = (mode & PersistenceMode.Groups) != PersistenceMode.None;
+				loadWorkingHoursSchema = (mode & PersistenceMode.WorkingHourSchema) != PersistenceMode.None;
 
 			}
 
-			if (flag1)
+			if (loadFields)
 			{
 				PropertyValue value = reader["Columns"];
 				// The collection is replaced even when the reader has no entry for it, so a
@@ -350,7 +350,7 @@ namespace Janus.Windows.TimeLine
 					value.DeserializeObject(fields);
 			}
 
-			if (flag10)
+			if (loadGroups)
 			{
 				PropertyValue value = reader["Groups"];
 				groups = new TimeLineGroupCollection(this);
@@ -358,28 +358,28 @@ namespace Janus.Windows.TimeLine
 					value.DeserializeObject(groups);
 			}
 			
-			if (flag11)
+			if (loadWorkingHoursSchema)
 			{
 				PropertyValue value = reader["WorkingHoursSchema"];
 				workingHoursSchema = new WorkingHoursSchema(this);
 				if (value != null)
 					value.DeserializeObject(workingHoursSchema);
 			}
-			if (flag7)
+			if (loadGroupHeaderTotals)
 			{
 				PropertyValue value = reader["GroupHeaderTotals"];
 				groupHeaderTotals = new TimeLineGroupHeaderTotalCollection(this);
 				if (value != null)
 					value.DeserializeObject(groupHeaderTotals);
 			}
-			if (flag5)
+			if (loadStoredFilters)
 			{
 				PropertyValue value = reader["StoredFilters"];
 				storedFilters = new TimeLineStoredFilterCollection(this);
 				if (value != null)
 					reader.DeserializeObject("StoredFilters", storedFilters);
 			}
-			if (flag6)
+			if (loadFilterCondition)
 			{
 				PropertyValue value = reader["FilterCondition"];
 				if (value != null)
@@ -405,14 +405,14 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			if (flag2)
+			if (loadImageList)
 				LoadInternalImageList(reader);
-			if (flag3)
+			if (loadAppearance)
 				LoadAppearanceProperties(reader);
-			if (flag4)
+			if (loadOtherProperties)
 				LoadBehaviorLayout(reader);
 
-			if (flag9)
+			if (loadFormatConditions)
 			{
 				PropertyValue value = reader["FormatConditions"];
 				formatConditions = new TimeLineFormatConditionCollection(this);
@@ -420,7 +420,7 @@ namespace Janus.Windows.TimeLine
 					value.DeserializeObject(formatConditions);
 			}
 
-			if (flag8)
+			if (loadDropDownCalendar)
 			{
 				PropertyValue value = reader["DropDownCalendar"];
 				if (value != null)

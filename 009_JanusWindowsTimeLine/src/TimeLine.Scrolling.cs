@@ -143,57 +143,57 @@ namespace Janus.Windows.TimeLine
 		{
 			// An interval outside the cases leaves its side at 0. The products are int, and 68
 			// years (2,144,448,000) is the largest year count that fits.
-			int num = 0;
-			int num2 = 0;
+			int upperSeconds = 0;
+			int lowerSeconds = 0;
 			switch (timescaleUpper.Interval)
 			{
 				case TimeLineInterval.Second:
-					num = timescaleUpper.Count;
+					upperSeconds = timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Minute:
-					num = 60 * timescaleUpper.Count;
+					upperSeconds = 60 * timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Hour:
-					num = 3600 * timescaleUpper.Count;
+					upperSeconds = 3600 * timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Day:
-					num = 86400 * timescaleUpper.Count;
+					upperSeconds = 86400 * timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Week:
-					num = 604800 * timescaleUpper.Count;
+					upperSeconds = 604800 * timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Month:
-					num = 2419200 * timescaleUpper.Count;
+					upperSeconds = 2419200 * timescaleUpper.Count;
 					break;
 				case TimeLineInterval.Year:
-					num = 31536000 * timescaleUpper.Count;
+					upperSeconds = 31536000 * timescaleUpper.Count;
 					break;
 			}
 				switch (timescaleLower.Interval)
 				{
 					case TimeLineInterval.Second:
-						num2 = timescaleLower.Count;
+						lowerSeconds = timescaleLower.Count;
 						break;
 					case TimeLineInterval.Minute:
-						num2 = 60 * timescaleLower.Count;
+						lowerSeconds = 60 * timescaleLower.Count;
 						break;
 					case TimeLineInterval.Hour:
-						num2 = 3600 * timescaleLower.Count;
+						lowerSeconds = 3600 * timescaleLower.Count;
 						break;
 					case TimeLineInterval.Day:
-						num2 = 86400 * timescaleLower.Count;
+						lowerSeconds = 86400 * timescaleLower.Count;
 						break;
 					case TimeLineInterval.Week:
-						num2 = 604800 * timescaleLower.Count;
+						lowerSeconds = 604800 * timescaleLower.Count;
 						break;
 					case TimeLineInterval.Month:
-						num2 = 2419200 * timescaleLower.Count;
+						lowerSeconds = 2419200 * timescaleLower.Count;
 						break;
 					case TimeLineInterval.Year:
-						num2 = 31536000 * timescaleLower.Count;
+						lowerSeconds = 31536000 * timescaleLower.Count;
 						break;
 				}
-			if (num > num2)
+			if (upperSeconds > lowerSeconds)
 			{
 				return false;
 			}
@@ -206,14 +206,14 @@ namespace Janus.Windows.TimeLine
 			base.Invalidate();
 		}
 
-		internal void ProcessItemChange(object obj, TimeLineItem timeLineItem, EditType editType)
+		internal void ProcessItemChange(object source, TimeLineItem timeLineItem, EditType editType)
 		{
 			switch (editType)
 			{
 				case EditType.Add:
 					// Only adds coming from this.items are checked against FilterConditionApplied and
 					// passed to layoutItems. Adds from other sources go straight to the row tree rebuild.
-					if (obj == this.items)
+					if (source == this.items)
 					{
 						if (this.FilterConditionApplied != null && !this.FilterConditionApplied.match(timeLineItem))
 						{
@@ -230,7 +230,7 @@ namespace Janus.Windows.TimeLine
 				}
 				case EditType.Remove:
 					this.RebuildRowTree();
-					if (obj == this.items)
+					if (source == this.items)
 					{
 						this.layoutItems.InnerRemove(timeLineItem);
 					}

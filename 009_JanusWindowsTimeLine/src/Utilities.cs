@@ -596,7 +596,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private static int CompareDates(object value1, object value2, GroupInterval interval)
 		{
-			int num = 0;
+			int result = 0;
 			try 
 			{
 				if (value1 == System.DBNull.Value)
@@ -646,25 +646,25 @@ namespace Janus.Windows.TimeLine
 							case GroupInterval.Date :
 								val1 = val1.Date;
 								val2 = val2.Date;
-								num = val1.CompareTo(val2);
+								result = val1.CompareTo(val2);
 								break;
 							case GroupInterval.Month :
 								if (val1.Year > val2.Year)
-									num = 1;
+									result = 1;
 								else if (val1.Year < val2.Year)
-									num = -1;
+									result = -1;
 								else if (val1.Month > val2.Month)
-									num = 1;
+									result = 1;
 								else if (val1.Month < val2.Month)
-									num = -1;
+									result = -1;
 								else
-									num = 0;
+									result = 0;
 								break;
 							case GroupInterval.Quarter :
 								if (val1.Year > val2.Year)
-									num = 1;
+									result = 1;
 								else if (val1.Year < val2.Year)
-									num = -1;
+									result = -1;
 								else
 								{
 									// Quarter number 1 to 4: months 1-3 give 1, months 10-12 give
@@ -672,37 +672,37 @@ namespace Janus.Windows.TimeLine
 									index1 = (val1.Month - 1) / 3 + 1;
 									index2 = (val2.Month - 1) / 3 + 1;
 									if (index1 > index2)
-										num = 1;
+										result = 1;
 									else if (index1 < index2)
-										num = -1;
+										result = -1;
 									else
-										num = 0;
+										result = 0;
 								}
 								break;
 							case GroupInterval.Year :
 								if (val1.Year > val2.Year)
-									num = 1;
+									result = 1;
 								else if (val1.Year < val2.Year)
-									num = -1;
+									result = -1;
 								else
-									num = 0;
+									result = 0;
 								break;
 							default :
 								break;
 						}
 					}
 					else
-						num = 1;
+						result = 1;
 				}
 				else if (value2 != null)
 				{
-					num = -1;
+					result = -1;
 				}
 			} 
 			catch
 			{
 			}
-			return num;
+			return result;
 		}
 		
 		public static int Compare(object value1, object value2, System.Collections.IComparer comparer)
