@@ -53,30 +53,30 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private void DrawBackground(Graphics g, Rectangle clipRectangle, DateTime compareBound, int itemRenderWidth, int startX)
 		{
-			DateTime dateTime1 = Floor(compareBound, BottomTier.Interval, BottomTier.Count);
-			DateTime dateTime2 = dateTime1;
+			DateTime columnStart = Floor(compareBound, BottomTier.Interval, BottomTier.Count);
+			DateTime columnEnd = columnStart;
 
 			// added the offset for the first item
 			int x = startX + clipRectangle.Left;
-			int days = secondsPerPixel;
+			int seconds = secondsPerPixel;
 			while (x < clipRectangle.Right)
 			{
 				// Years and months vary in length, so they advance by calendar arithmetic; every
 				// other interval advances by the fixed number of seconds held in secondsPerPixel.
 				if (BottomTier.Interval == TimeLineInterval.Year)
 				{
-					dateTime2 = dateTime1.AddYears(BottomTier.Count);
+					columnEnd = columnStart.AddYears(BottomTier.Count);
 				}
 				else if (BottomTier.Interval == TimeLineInterval.Month)
 				{
-					dateTime2 = dateTime1.AddMonths(BottomTier.Count);
+					columnEnd = columnStart.AddMonths(BottomTier.Count);
 				}
 				else
 				{
-					dateTime2 = dateTime1.AddSeconds(days);
+					columnEnd = columnStart.AddSeconds(seconds);
 				}
 
-				DateRange range = new DateRange(dateTime1, dateTime2);
+				DateRange range = new DateRange(columnStart, columnEnd);
 				TimeLineHourRangeCollection workHours = WorkingHourSchema.GetCollectionForDateRange(range);
 
 				TimeLineFormatStyle style = new TimeLineFormatStyle(WorkingTimeFormatStyle);
@@ -117,15 +117,15 @@ namespace Janus.Windows.TimeLine
 
 				style.ResetCache();
 				x += itemRenderWidth;
-				dateTime1 = dateTime2;
+				columnStart = columnEnd;
 			}
 		}
 
 		internal void PaintBackground(Graphics g, Rectangle clipRectangle, Image bgImage, Rectangle decoratorBounds, DateTime compareBound, int itemRenderWidth, int startX)
 		{
 			// Nothing is painted when the decorator bounds and the clip rectangle do not overlap.
-			Rectangle tmp = Rectangle.Intersect(decoratorBounds, clipRectangle);
-			if (tmp.Width == 0 || tmp.Height == 0) return;
+			Rectangle overlap = Rectangle.Intersect(decoratorBounds, clipRectangle);
+			if (overlap.Width == 0 || overlap.Height == 0) return;
 			TimeLineFormatStyle style = new TimeLineFormatStyle(this.timeLineFormatStyle);
 			// An empty style colour falls back to the control's BackColor, so the area is always
 			// filled with some colour.
@@ -134,13 +134,13 @@ namespace Janus.Windows.TimeLine
 				style.BackColor = BackColor;
 			}
 
-			Brush backgroundBrush = style.GetBackColorBrush(tmp);
+			Brush backgroundBrush = style.GetBackColorBrush(overlap);
 			if (backgroundBrush != null)
 			{
-				g.FillRectangle(backgroundBrush, tmp);
+				g.FillRectangle(backgroundBrush, overlap);
 			}
 
-			tmp = Rectangle.Intersect(decoratorBounds, clipRectangle);
+			overlap = Rectangle.Intersect(decoratorBounds, clipRectangle);
 			style.ResetCache();
 			// The layers are drawn in this order: base colour, background image, working-time
 			// shading, watermark. Each layer paints over the one before it.
@@ -163,8 +163,8 @@ namespace Janus.Windows.TimeLine
 
 		internal void DrawBackgroundImage(Graphics g, Rectangle clipRectangle, Image bgImage, BackgroundImageDrawMode drawMode, Rectangle backgroundRect)
 		{
-			Rectangle tmp = Rectangle.Intersect(backgroundRect, clipRectangle);
-			if (tmp.Width == 0 || tmp.Height == 0) return;
+			Rectangle overlap = Rectangle.Intersect(backgroundRect, clipRectangle);
+			if (overlap.Width == 0 || overlap.Height == 0) return;
 			// Empty means the control's own draw mode (backgroundImageDrawMode) is used instead.
 			if (drawMode == BackgroundImageDrawMode.Empty) drawMode = backgroundImageDrawMode;
 			if (bgImage != null)

@@ -301,21 +301,21 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Initialize timeline row within a group.
 		/// </summary>
-		/// <param name="sr">The records holding the groups.</param>
-		/// <param name="hs">The arraylist that we use to store the timeline rows.</param>
-		/// <param name="pj">Parent timeline row. This is null, for the first timeline row.</param>
-		private void Initialize_Groups(RowNodeCollection sr, System.Collections.ArrayList hs, TimeLineGroupRow pj)
+		/// <param name="nodes">The records holding the groups.</param>
+		/// <param name="rows">The arraylist that we use to store the timeline rows.</param>
+		/// <param name="parent">Parent timeline row. This is null, for the first timeline row.</param>
+		private void Initialize_Groups(RowNodeCollection nodes, System.Collections.ArrayList rows, TimeLineGroupRow parent)
 		{
 			TimeLineGroupRow row = null;
 			// Depth-first: each group is added before its subgroups, so the list follows the tree
 			// order.
-			foreach (RowNode item in sr)
+			foreach (RowNode item in nodes)
 			{
 				if (item.Type == RowType.Group)
 				{
-					row = new TimeLineGroupRow(item.Group, item.Item, item.Children, item, this, pj);
-					hs.Add(row);
-					Initialize_Groups(item.Children, hs, row);
+					row = new TimeLineGroupRow(item.Group, item.Item, item.Children, item, this, parent);
+					rows.Add(row);
+					Initialize_Groups(item.Children, rows, row);
 				}
 			}
 		}
@@ -323,43 +323,43 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Initialize rows
 		/// </summary>
-		private void InitializeTimelineRows(Graphics g, RowNodeCollection kc, RowInfo mc)
+		private void InitializeTimelineRows(Graphics g, RowNodeCollection nodes, RowInfo parentRow)
 		{
-			// Only the innermost level lays out records; hr is the group's indent level, or 0 when
+			// Only the innermost level lays out records; the level passed is the group's indent level, or 0 when
 			// there is no group.
-			if (kc.Group == null)
+			if (nodes.Group == null)
 			{
 				//If we are in the innermost group
-				if (mc.Node.Group != null)
+				if (parentRow.Node.Group != null)
 				{
-					Record_Collect(kc, g, mc, mc.Node.Group.Index);
+					Record_Collect(nodes, g, parentRow, parentRow.Node.Group.Index);
 				}
 				else
 				{
-					Record_Collect(kc, g, mc, 0);
+					Record_Collect(nodes, g, parentRow, 0);
 				}
 			}
 			else
 			{
-				RowInfo ass;
+				RowInfo row;
 
-				foreach (RowNode schim in kc)
+				foreach (RowNode node in nodes)
 				{
-					ass = new RowInfo(RowType.Group, schim, mc);
-					ass.GroupIndex = kc.Group.Index;
-					ass.GroupRow = FindGroupRow(schim);
-					if (ass.GroupRow != null)
+					row = new RowInfo(RowType.Group, node, parentRow);
+					row.GroupIndex = nodes.Group.Index;
+					row.GroupRow = FindGroupRow(node);
+					if (row.GroupRow != null)
 					{
-						ass.GroupRow.ParentInfo = ass;
+						row.GroupRow.ParentInfo = row;
 					}
 
 					// The group row is added before its children's rows, so rows appear in tree
 					// order.
-					tierRenderer.Add(ass); 
+					tierRenderer.Add(row); 
 
-					if (schim.Children != null)
+					if (node.Children != null)
 					{
-						this.InitializeTimelineRows(g, schim.Children, ass);
+						this.InitializeTimelineRows(g, node.Children, row);
 
 					}
 				}
@@ -637,16 +637,16 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Lays the given records out into timeline rows.
 		/// </summary>
-		private void Record_Collect(RowNodeCollection Rs, Graphics panel, RowInfo dt, int hr)
+		private void Record_Collect(RowNodeCollection nodes, Graphics graphics, RowInfo parentRow, int level)
 		{
-			// s() runs once, on the first collection after rowsInvalid is set.
+			// InitializeValueLists runs once, on the first collection after rowsInvalid is set.
 			if (rowsInvalid)
 			{
 				InitializeValueLists();
 				rowsInvalid = false;
 			}
-			int W = 0;
-			ItemLaneCollection wUnavailable = new ItemLaneCollection();
+			int addedRows = 0;
+			ItemLaneCollection lanes = new ItemLaneCollection();
 			float pixelsPerInterval = ((float)intervalWidth);
 			StringFormat stringFormat = new StringFormat();
 			stringFormat.LineAlignment = StringAlignment.Center;
@@ -654,110 +654,110 @@ namespace Janus.Windows.TimeLine
 			stringFormat.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
 			string stringToUse = global::b.a("");
 			TimeLineFormatStyle currentFormatStyle = new TimeLineFormatStyle(itemFormatStyle);
-			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !dt.Expanded;
+			bool processGroupAsRowHeader = ShowLastGroupAsRowHeader && Groups.Count > 0 && !parentRow.Expanded;
 			bool cancelPresort = ShowLastGroupAsRowHeader && groups.Count > 0;
 			int numRowsBeforeUpdate = tierRenderer.Count;
-			foreach (RowNode tmpi in Rs)
+			foreach (RowNode node in nodes)
 			{
-				TimeLineItem record2 = tmpi.Record;
-				record2.GroupIndex = hr;
+				TimeLineItem record = node.Record;
+				record.GroupIndex = level;
 				DateTime timelineItemStartTime;
-				object lsb = record2.StartTime;
-				DateTime doitnow = record2.EndTime;
+				object startValue = record.StartTime;
+				DateTime endTime = record.EndTime;
 				// Items whose StartTime is DBNull get no row at all. A start that fails the cast
 				// is placed at DateTime.MinValue.
-				if (lsb != System.DBNull.Value)
+				if (startValue != System.DBNull.Value)
 				{
 					timelineItemStartTime = DateTime.MinValue;
 					try
 					{
-						timelineItemStartTime = (DateTime)lsb;
+						timelineItemStartTime = (DateTime)startValue;
 					}
 					catch { }
 					double leftCoordinate = DateTimeToPixelX(MinDate, timelineItemStartTime);
 					if (showLabel)
 					{
-						stringToUse = GenerateItemText(record2);
+						stringToUse = GenerateItemText(record);
 					}
 					bool doesNotFitAnywhere = true;
 					double rightCoordinate;
 					// Each lane holds its right edge in intervals. The item goes into the first
 					// lane that ends at or before its left edge. With a row header, the first lane
 					// always takes it, so every item shares one lane.
-					foreach (ItemLane item in wUnavailable)
+					foreach (ItemLane item in lanes)
 					{
 						if ((processGroupAsRowHeader || item.GetEnd() <= leftCoordinate))
 						{
 							doesNotFitAnywhere = false;
-							rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
+							rightCoordinate = DateTimeToPixelX(timelineItemStartTime, endTime);
 							//temporarily setting the right X
-							item.SetEnd(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
-							record2.RealDuration = rightCoordinate;
+							item.SetEnd(leftCoordinate + MeasureString(graphics, stringToUse, record, stringFormat, currentFormatStyle) / pixelsPerInterval);
+							record.RealDuration = rightCoordinate;
 							if (rightCoordinate + leftCoordinate > item.GetEnd())
 							{
 								item.SetEnd(rightCoordinate + leftCoordinate);
 							}
-							record2.LaneEnd = item.GetEnd();
-							record2.Position = leftCoordinate;
-							record2.Lane = item.GetIndex();
+							record.LaneEnd = item.GetEnd();
+							record.Position = leftCoordinate;
+							record.Lane = item.GetIndex();
 							break;
 						}
 					}
-					// No lane had room, so a new lane and a new record row are added. W counts
-					// these rows for dt.
+					// No lane had room, so a new lane and a new record row are added. addedRows counts
+					// these rows for parentRow.
 					if (doesNotFitAnywhere)
 					{
-						++W;
-						RowInfo jZw = new RowInfo(RowType.Record, hr, dt);
-						if (cancelPresort && dt != null)
+						++addedRows;
+						RowInfo newRow = new RowInfo(RowType.Record, level, parentRow);
+						if (cancelPresort && parentRow != null)
 						{
-							TimeLineGroupRow jCourse = dt.GroupRow;
-							jZw.GroupRow = jCourse;
+							TimeLineGroupRow groupRow = parentRow.GroupRow;
+							newRow.GroupRow = groupRow;
 						}
-						ItemLane Dn = wUnavailable.AddLane();
-						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, doitnow);
-						Dn.SetEnd(leftCoordinate + MeasureString(panel, stringToUse, record2, stringFormat, currentFormatStyle) / pixelsPerInterval);
-						record2.RealDuration = rightCoordinate;
-						if (rightCoordinate + leftCoordinate > Dn.GetEnd())
+						ItemLane lane = lanes.AddLane();
+						rightCoordinate = DateTimeToPixelX(timelineItemStartTime, endTime);
+						lane.SetEnd(leftCoordinate + MeasureString(graphics, stringToUse, record, stringFormat, currentFormatStyle) / pixelsPerInterval);
+						record.RealDuration = rightCoordinate;
+						if (rightCoordinate + leftCoordinate > lane.GetEnd())
 						{
-							Dn.SetEnd(rightCoordinate + leftCoordinate);
+							lane.SetEnd(rightCoordinate + leftCoordinate);
 						}
-						record2.LaneEnd = Dn.GetEnd();
-						record2.Position = leftCoordinate;
-						record2.Lane = Dn.GetIndex();
-						tierRenderer.Add(jZw);
+						record.LaneEnd = lane.GetEnd();
+						record.Position = leftCoordinate;
+						record.Lane = lane.GetIndex();
+						tierRenderer.Add(newRow);
 					}
 				}
 			}
 			if (cancelPresort)
 			{
-				RowInfo TgroupRow;
+				RowInfo firstRow;
 				int width, x, currentRow;
 				Rectangle groupRowHeaderRectangle;
 				int count;
-				RowInfo TgroupRow1;
-				TgroupRow = tierRenderer[numRowsBeforeUpdate];
+				RowInfo row;
+				firstRow = tierRenderer[numRowsBeforeUpdate];
 
 				// Calculate the dimensions of the rectangle to draw around this
 				width = RowHeaderWidth;
-				currentRow = hr;
-				// The header is indented by groupIndent pixels for each group level hr.
+				currentRow = level;
+				// The header is indented by groupIndent pixels for each group level.
 				x = ClientRectangle.Left + this.groupIndent * currentRow;
 				// Rows overlap by one shared border pixel: three rows of height 25 span 25*3 - 2 =
 				// 73 px.
 				int height = RowHeight * (tierRenderer.Count - numRowsBeforeUpdate) - (tierRenderer.Count - (numRowsBeforeUpdate + 1));
 				groupRowHeaderRectangle = new Rectangle(x, 0, width, height);
-				TgroupRow.GroupRowHeaderRectangle = groupRowHeaderRectangle;
+				firstRow.GroupRowHeaderRectangle = groupRowHeaderRectangle;
 
 				// Only the first row added here keeps the header rectangle. The rest get
 				// Rectangle.Empty, so the header is drawn once across them all.
 				for (count = numRowsBeforeUpdate + 1; count < tierRenderer.Count; ++count)
 				{
-					TgroupRow1 = tierRenderer[count];
-					TgroupRow1.GroupRowHeaderRectangle = Rectangle.Empty;
+					row = tierRenderer[count];
+					row.GroupRowHeaderRectangle = Rectangle.Empty;
 				}
 			}
-			dt.RowCount = W;
+			parentRow.RowCount = addedRows;
 
 			currentFormatStyle.ResetCache();
 		}
