@@ -1213,8 +1213,8 @@ namespace Janus.Windows.TimeLine
 			if (InPlaceEditItem != null && itemEditor != null)
 			{
 				Rectangle editorBounds = Utilities.ToRectangle(editingItem.proposedLayoutRectangle);
-				// The editor's left edge may not enter the row header indent for its level. it and
-				// iu record whether the left or right edge was cut.
+				// The editor's left edge may not enter the row header indent for its level.
+				// showLeftBorder and showRightBorder record whether the left or right edge was cut.
 				int minLeft = ClientRectangle.Left + groupIndent * editingItem.GroupIndex + 1;
 				if (editorBounds.X < minLeft)
 				{

@@ -243,7 +243,7 @@ namespace Janus.Windows.TimeLine
 					break;
 			}
 
-            // K runs after every edit, including unmatched edit types.
+            // RebuildRows runs after every edit, including unmatched edit types.
             this.RebuildRows();
 		}
 
