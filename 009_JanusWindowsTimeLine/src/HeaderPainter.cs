@@ -199,8 +199,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (r.Width > 0 && r.Height > 0)
 			{
-				Brush lBrush = new LinearGradientBrush(r, brightColor, lightColor, angle);
-				return lBrush;
+				return new LinearGradientBrush(r, brightColor, lightColor, angle);
 			}
 			else
 				return new SolidBrush(lightColor);

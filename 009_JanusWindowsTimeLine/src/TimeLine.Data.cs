@@ -1200,8 +1200,7 @@ namespace Janus.Windows.TimeLine
                         PropertyDescriptor property = props.Find(field.DataMember, true);
                         if (property != null)
                         {
-                            object value = property.GetValue(this.currencyManager.List[item.ownerIndex]);
-                            return value;
+                            return property.GetValue(this.currencyManager.List[item.ownerIndex]);
                         }
                         else
                         {
@@ -1261,8 +1260,7 @@ namespace Janus.Windows.TimeLine
                     if (!field.DataMember.Equals(string.Empty))
                     {
                         PropertyDescriptor property = props.Find(field.DataMember, true);
-                        TypeCode code = Type.GetTypeCode(property.PropertyType);
-                        return code;
+                        return Type.GetTypeCode(property.PropertyType);
                     }
                 }
                 return TypeCode.String;

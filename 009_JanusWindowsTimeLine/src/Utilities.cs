@@ -984,8 +984,7 @@ namespace Janus.Windows.TimeLine
 			int top = (int) System.Math.Round( rectF.Top, 0 );
 			int width = (int) System.Math.Round( rectF.Width, 0 );
 			int height = (int) System.Math.Round( rectF.Height, 0 );
-			System.Drawing.Rectangle rect = new System.Drawing.Rectangle( left, top, width, height ); 
-			return rect;
+			return new System.Drawing.Rectangle( left, top, width, height ); 
 		}
 
 		/// <summary>

@@ -30,8 +30,7 @@ namespace Janus.Windows.TimeLine.Design
 			{
 			    ConstructorInfo ctor;
 				ctor = typeof(WorkingHourException).GetConstructor(new Type[] {});
-			    InstanceDescriptor instance = new InstanceDescriptor( ctor, new object[]{});
-				return instance;
+			    return new InstanceDescriptor( ctor, new object[]{});
 			}
 			return base.ConvertTo(context, culture, value, destinationType);
 		}

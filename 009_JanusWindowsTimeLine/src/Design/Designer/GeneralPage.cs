@@ -224,20 +224,17 @@ namespace Janus.Windows.TimeLine.Design.Designer
 
         private TreeNode CreateTreeFormatStyle(TimeLineFormatStyle formatStyle)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, formatStyle), 7, 7);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, formatStyle), 7, 7);
         }
 
         private TreeNode CreateTreeStoredFilterCollection(TimeLineStoredFilterCollection storedFilters)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, storedFilters), 4, 4);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, storedFilters), 4, 4);
         }
 
         private TreeNode CreateTreeGroupHeaderTotalCollection(TimeLineGroupHeaderTotalCollection groupHeaderTotals)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, groupHeaderTotals), 3, 3);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, groupHeaderTotals), 3, 3);
         }
 
         /// <summary>
@@ -271,14 +268,12 @@ namespace Janus.Windows.TimeLine.Design.Designer
 
         private TreeNode CreateTreeWorkingHourRangeCollection(TimeLineHourRangeCollection collection)
         {
-            TreeNode node = new TreeNode("Working Hours Range", 8, 8);
-            return node;
+            return new TreeNode("Working Hours Range", 8, 8);
         }
 
         private TreeNode CreateTreeWorkingHourExceptionCollection(WorkingHourExceptionCollection collection)
         {
-            TreeNode node = new TreeNode("Working Hour Exceptions", 9, 9);
-            return node;
+            return new TreeNode("Working Hour Exceptions", 9, 9);
         }
 
         private TreeNode CreateTreeWorkingHourSchema(WorkingHoursSchema schema)
@@ -307,20 +302,17 @@ namespace Janus.Windows.TimeLine.Design.Designer
 
         private TreeNode CreateTreeFieldCollection(TimeLineFieldCollection fields)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, fields), 1, 1);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, fields), 1, 1);
         }
 
         private TreeNode CreateTreeFormatConditionCollection(TimeLineFormatConditionCollection formatConditions)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, formatConditions), 2, 2);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, formatConditions), 2, 2);
         }
 
         private TreeNode CreateTreeGroupCollection(TimeLineGroupCollection groups)
         {
-            TreeNode node = new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, groups), 3, 3);
-            return node;
+            return new TreeNode(DesignerDescriptions.GetDescription(fpvTimeLine, groups), 3, 3);
         }
 
         #region Component Designer generated code
