@@ -1009,42 +1009,42 @@ namespace Janus.Windows.TimeLine
 							if (this.IsThemed)
 							{
 
-								System.Drawing.SolidBrush solidBrush4 = new System.Drawing.SolidBrush(this.helper.tabColor1);
-								Rectangle rrt2 = italicInfo.Bounds;
+								System.Drawing.SolidBrush headerBrush = new System.Drawing.SolidBrush(this.helper.tabColor1);
+								Rectangle headerRect = italicInfo.Bounds;
 								// With several columns, header fills are narrowed by one pixel,
 								// and shifted after the first column, so a gap separates adjacent
 								// headers.
 								if (this.columns > 1)
 								{
-									rrt2.Width -= 1;
+									headerRect.Width -= 1;
 									if (col > 0)
 									{
-										rrt2.X += 1;
+										headerRect.X += 1;
 									}
 								}
-								g.FillRectangle(solidBrush4, rrt2);
+								g.FillRectangle(headerBrush, headerRect);
 
-								solidBrush4.Dispose();
-								solidBrush4 = null;
+								headerBrush.Dispose();
+								headerBrush = null;
 							}
 							else
 							{
-								Rectangle rrt2 = italicInfo.Bounds;
+								Rectangle headerRect = italicInfo.Bounds;
 								// The style brush is created one pixel taller than the rectangle
 								// it fills, which keeps a gradient from ending exactly at the
 								// edge.
-								rrt2.Height += 1;
-								Brush solidBrushV = HeaderFormatStyle.GetBackColorBrush(rrt2);
-								rrt2.Height -= 1;
+								headerRect.Height += 1;
+								Brush solidBrushV = HeaderFormatStyle.GetBackColorBrush(headerRect);
+								headerRect.Height -= 1;
 								if (this.columns > 1)
 								{
-									rrt2.Width -= 1;
+									headerRect.Width -= 1;
 									if (col > 0)
 									{
-										rrt2.X += 1;
+										headerRect.X += 1;
 									}
 								}
-								g.FillRectangle(solidBrushV, rrt2);
+								g.FillRectangle(solidBrushV, headerRect);
 							}
 						}
 						else
@@ -1311,10 +1311,10 @@ namespace Janus.Windows.TimeLine
 			drawFormat.Alignment = StringAlignment.Far;
 			drawFormat.LineAlignment = StringAlignment.Center;
 			drawFormat.FormatFlags = StringFormatFlags.NoWrap;
-			TimeLineFormatStyle df7 = TimeLineFormatStyle.GetVersion1Style(daysFormatStyle);
-			TimeLineFormatStyle df1 = df7.Override(this.selectedFormatStyle);
-			TimeLineFormatStyle df2 = df7.Override(this.trailingFormatStyle);
-			TimeLineFormatStyle style4 = df7.Override(this.dayHeadersFormatStyle);
+			TimeLineFormatStyle dayStyle = TimeLineFormatStyle.GetVersion1Style(daysFormatStyle);
+			TimeLineFormatStyle selectedStyle = dayStyle.Override(this.selectedFormatStyle);
+			TimeLineFormatStyle trailingStyle = dayStyle.Override(this.trailingFormatStyle);
+			TimeLineFormatStyle dayHeaderStyle = dayStyle.Override(this.dayHeadersFormatStyle);
 			if (this.headerFormatStyle.BackColorGradient.IsEmpty)
 			{
 				this.gridPen = new Pen(ControlPaint.Dark(this.headerFormatStyle.BackColor, 0f));
@@ -1324,39 +1324,39 @@ namespace Janus.Windows.TimeLine
 				this.gridPen = new Pen(ControlPaint.Dark(this.headerFormatStyle.BackColorGradient, 0f));
 			}
 			DateTimeFormatInfo currentInfo = DateTimeFormatInfo.CurrentInfo;
-			this.dayHeaderBrush = style4.GetForeColorBrush(ForeColor);
-			Font font = style4.GetStyleFont(base.Font);
+			this.dayHeaderBrush = dayHeaderStyle.GetForeColorBrush(ForeColor);
+			Font font = dayHeaderStyle.GetStyleFont(base.Font);
 			int lastWeekBottom = 0;
 			int firstWeekTop = 0;
-			int num3 = 0;
-			while (num3 < 7)
+			int dayIndex = 0;
+			while (dayIndex < 7)
 			{
 				// First draws the seven weekday headings with a grid line under each, then the 6x7
 				// grid of days.
-				CalendarDay info2 = info.AtDay(num3);
-				Rectangle headerRect = info2.Rectangle;
+				CalendarDay headerDay = info.AtDay(dayIndex);
+				Rectangle headerRect = headerDay.Rectangle;
 				headerRect.Height = headerRect.Height-1;
 				g.DrawLine(gridPen, headerRect.Left, headerRect.Bottom, headerRect.Right, headerRect.Bottom);
-				Brush brush2 = style4.GetBackColorBrush(headerRect);
-				if (brush2 != null)
+				Brush headerBrush = dayHeaderStyle.GetBackColorBrush(headerRect);
+				if (headerBrush != null)
 				{
-					g.FillRectangle(brush2, headerRect);
+					g.FillRectangle(headerBrush, headerRect);
 				}
 				RectangleF ef = headerRect;
 				if (this.dayHeaderBrush != null)
 				{
-					g.DrawString(this.dayNames[num3], font, this.dayHeaderBrush, ef, drawFormat);
+					g.DrawString(this.dayNames[dayIndex], font, this.dayHeaderBrush, ef, drawFormat);
 				}
-				num3++;
+				dayIndex++;
 			}
 			bool isSelected = false;
-			for (int more = 0; more < 6; more++)
+			for (int row = 0; row < 6; row++)
 			{
 				for (int index = 0; index < 7; index++)
 				{
 					// A day is selected only when it matches currentDate and the date has not been
 					// cleared.
-					CalendarDay dayInfo = info.AtPosition(more, index);
+					CalendarDay dayInfo = info.AtPosition(row, index);
 					if (dayInfo.ActualDay == this.currentDate && !this.dateCleared)
 					{
 						isSelected = true;
@@ -1371,12 +1371,12 @@ namespace Janus.Windows.TimeLine
 					if (isSelected && CurrentVisualStyle == VisualStyle.Office2003 && this.helper != null)
 					{
 						brush = new SolidBrush(helper.highlightColor);
-						textBrush = this.GetTextBrush(dayInfo, df7, df1, df2, false);
+						textBrush = this.GetTextBrush(dayInfo, dayStyle, selectedStyle, trailingStyle, false);
 					}
 					else
 					{
-						brush = this.GetDayBrush(dayInfo, df7, df1, df2, isSelected);
-						textBrush = this.GetTextBrush(dayInfo, df7, df1, df2, isSelected);
+						brush = this.GetDayBrush(dayInfo, dayStyle, selectedStyle, trailingStyle, isSelected);
+						textBrush = this.GetTextBrush(dayInfo, dayStyle, selectedStyle, trailingStyle, isSelected);
 					}
 					Rectangle bounds = dayInfo.Rectangle;
 					if (brush != null)
@@ -1386,26 +1386,26 @@ namespace Janus.Windows.TimeLine
 					RectangleF textRect = bounds;
 					if (dayInfo.IsValidTime)
 					{
-						Font font3;
+						Font dayFont;
 						if (dayInfo.HasEnterTime)
 						{
-							font3 = this.GetDayFont(dayInfo, df7, df1, df2, isSelected);
+							dayFont = this.GetDayFont(dayInfo, dayStyle, selectedStyle, trailingStyle, isSelected);
 							// The bolded font is created for this one cell and disposed right
 							// after drawing, so bold dates do not keep fonts alive.
-							font3 = new Font(font3, font3.Style | FontStyle.Bold);
+							dayFont = new Font(dayFont, dayFont.Style | FontStyle.Bold);
 						}
 						else
 						{
-							font3 = this.GetDayFont(dayInfo, df7, df1, df2, isSelected);
+							dayFont = this.GetDayFont(dayInfo, dayStyle, selectedStyle, trailingStyle, isSelected);
 						}
 						if (textBrush != null)
 						{
-							g.DrawString(dayInfo.Display, font3, textBrush, textRect, drawFormat);
+							g.DrawString(dayInfo.Display, dayFont, textBrush, textRect, drawFormat);
 						}
 						if (dayInfo.HasEnterTime)
 						{
-							font3.Dispose();
-							font3 = null;
+							dayFont.Dispose();
+							dayFont = null;
 						}
 						if (this.todayRect && dayInfo.ActualDay == DateTime.Today)
 						{
@@ -1419,7 +1419,7 @@ namespace Janus.Windows.TimeLine
 					}
 					// A bottom grid line is drawn only under the last row, and only when a footer
 					// or scroll area follows.
-					if (more == 5)
+					if (row == 5)
 					{
 						if (this.footerVisible || this.scrollVisible)
 						{
@@ -1432,29 +1432,29 @@ namespace Janus.Windows.TimeLine
 					// Alignment is switched to Near just for the week number and restored below,
 					// because the same StringFormat is reused for the day cells.
 					drawFormat.Alignment = StringAlignment.Near;
-					CalendarDay info4 = info.AtPosition(more, 6);
+					CalendarDay weekCell = info.AtPosition(row, 6);
 					// The week number is taken from the row's last cell. If that cell is not valid
 					// (a row holding only leading days), the first cell is used instead.
-					if (!info4.IsValidTime)
+					if (!weekCell.IsValidTime)
 					{
-						info4 = info.AtPosition(more, 0);
+						weekCell = info.AtPosition(row, 0);
 					}
-					if (info4.IsValidTime)
+					if (weekCell.IsValidTime)
 					{
-						int weekOfYear = currentInfo.Calendar.GetWeekOfYear(info4.ActualDay, this.WeekRule, day);
-						RectangleF ef9 = info4.Rectangle;
-						ef9.X = info.LabelBounds.X;
+						int weekOfYear = currentInfo.Calendar.GetWeekOfYear(weekCell.ActualDay, this.WeekRule, day);
+						RectangleF weekRect = weekCell.Rectangle;
+						weekRect.X = info.LabelBounds.X;
 						if (this.dayHeaderBrush != null)
 						{
-							g.DrawString(weekOfYear.ToString(Application.CurrentCulture), this.WeekNumberFont, this.dayHeaderBrush, ef9, drawFormat);
+							g.DrawString(weekOfYear.ToString(Application.CurrentCulture), this.WeekNumberFont, this.dayHeaderBrush, weekRect, drawFormat);
 						}
 						// Records how far the vertical separator next to the week numbers is
 						// drawn.
-						lastWeekBottom = info4.Rectangle.Bottom - 3;
+						lastWeekBottom = weekCell.Rectangle.Bottom - 3;
 					}
 					else
 					{
-						lastWeekBottom = info4.Rectangle.Top;
+						lastWeekBottom = weekCell.Rectangle.Top;
 					}
 					drawFormat.Alignment = StringAlignment.Far;
 				}
@@ -1464,9 +1464,9 @@ namespace Janus.Windows.TimeLine
 				firstWeekTop = info.AtDay(0).Rectangle.Bottom;
 				g.DrawLine(this.gridPen, info.LabelBounds.Right, firstWeekTop, info.LabelBounds.Right, lastWeekBottom);
 			}
-			df7.ResetCache();
-			df1.ResetCache();
-			df2.ResetCache();
+			dayStyle.ResetCache();
+			selectedStyle.ResetCache();
+			trailingStyle.ResetCache();
 			this.gridPen.Dispose();
 			this.gridPen = null;
 			drawFormat.Dispose();
@@ -1513,11 +1513,11 @@ namespace Janus.Windows.TimeLine
 				}
 				else
 				{
-					Bitmap bitmap2 = new Bitmap(typeof(TimeLine), "GotoNextArrow.ico");
-					if (bitmap2 != null)
+					Bitmap bitmap = new Bitmap(typeof(TimeLine), "GotoNextArrow.ico");
+					if (bitmap != null)
 					{
-						bitmap2.MakeTransparent(Color.Magenta);
-						helper.DrawIconImage(g, bitmap2, rect, foreColor, i, this.borderSize.Width / 2);
+						bitmap.MakeTransparent(Color.Magenta);
+						helper.DrawIconImage(g, bitmap, rect, foreColor, i, this.borderSize.Width / 2);
 					}
 				}
 			}
@@ -1539,13 +1539,13 @@ namespace Janus.Windows.TimeLine
 					point = new Point( (rect.Right - 6), (rect.Top + rect.Height / 2) );
 				}
 				
-				Point point3 = point;
+				Point lowerPoint = point;
 				g.DrawLine(penBrush, point.X, point.Y, point.X - i, point.Y);
 				for (line = 0; line < 4; line++)
 				{
 					point.Offset(-i, -1);
-					point3.Offset(-i, 1);
-					g.DrawLine(penBrush, point, point3);
+					lowerPoint.Offset(-i, 1);
+					g.DrawLine(penBrush, point, lowerPoint);
 				}
 
 				penBrush.Dispose();
@@ -2092,7 +2092,7 @@ namespace Janus.Windows.TimeLine
 
 						diffMonths += (diffYears * 12);
 
-						DateTime dt2 = day;
+						DateTime lastDay = day;
 
 						// A month before the lower limit (maxDate) is replaced by that limit. The
 						// recursive call then runs the same checks on it.
@@ -2105,15 +2105,15 @@ namespace Janus.Windows.TimeLine
 
 						if (dtps.Length > 1)
 						{
-							// dt2 becomes the last month the grid will show. For example, two
+							// lastDay becomes the last month the grid will show. For example, two
 							// months shown from 1 Apr give May, and the next line makes it 31 May.
-							dt2 = day.AddMonths(dtps.Length - 1);
+							lastDay = day.AddMonths(dtps.Length - 1);
 						}
-						dt2 = new DateTime(dt2.Year, dt2.Month, DateTime.DaysInMonth(dt2.Year,dt2.Month));
+						lastDay = new DateTime(lastDay.Year, lastDay.Month, DateTime.DaysInMonth(lastDay.Year,lastDay.Month));
 
 						// If the last shown day reaches the upper bound, the grid start is pulled
 						// back by the grid size and checked again recursively.
-						if (GetLastDisplayableMonth() <= dt2)
+						if (GetLastDisplayableMonth() <= lastDay)
 						{
 							this.DisplayMonth = GetLastDisplayableMonth().AddMonths(-dtps.Length);
 							return;
