@@ -97,13 +97,13 @@ namespace Janus.Windows.TimeLine
             groupBuilder.Children.Sort();
             this.rootRow = new RowInfo(RowType.SourceRow, groupBuilder, null);
             // The Graphics object lives only for FormatDataRows and is disposed right after it.
-            Graphics g1 = this.CreateGraphics();
+            Graphics graphics = this.CreateGraphics();
             // FormattingGroupRow handlers run before the data rows are formatted, so what they set
             // is in place when FormatDataRows runs.
             this.InitializeValueLists();
-            this.InitializeTimelineRows(g1, groupBuilder.Children, rootRow);
-            g1.Dispose();
-            g1 = null;
+            this.InitializeTimelineRows(graphics, groupBuilder.Children, rootRow);
+            graphics.Dispose();
+            graphics = null;
             // Needs tierRenderer, which the steps above fill.
             this.FormatGroupRowList();
             needToInitialize = false;

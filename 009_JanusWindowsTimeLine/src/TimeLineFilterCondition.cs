@@ -467,7 +467,7 @@ namespace Janus.Windows.TimeLine
         /// <returns></returns>
         private bool IsMatching(TimeLineItem item)
         {
-            object obj = item.DataRow;
+            object dataRow = item.DataRow;
 
             // Without a TimeLine no field value can be read, so every item passes.
             if (this.TimeLine == null)
@@ -475,7 +475,7 @@ namespace Janus.Windows.TimeLine
                 return true;
             }
 
-            if (obj == null)
+            if (dataRow == null)
             {
                 return false;
             }
@@ -600,14 +600,14 @@ namespace Janus.Windows.TimeLine
 
             // When this node has no field of its own, its IsMatching result is only a placeholder,
             // so the first subcondition's result replaces it instead of being combined with it.
-            bool flag = FieldsAreNull();
+            bool replaceResult = FieldsAreNull();
             
             foreach (TimeLineFilterCondition condition in this.conditions)
             {
                 switch (condition.LogicalOperator)
                 {
                     case LogicalOperator.Or:
-                        if (flag)
+                        if (replaceResult)
                         {
                             returnValue = condition.DoMatch(item);
                         }
@@ -617,7 +617,7 @@ namespace Janus.Windows.TimeLine
                         }
                         break;
                     case LogicalOperator.Xor:
-                        if (flag)
+                        if (replaceResult)
                         {
                             returnValue = condition.DoMatch(item);
                         }
@@ -629,7 +629,7 @@ namespace Janus.Windows.TimeLine
                     // Any operator other than Or and Xor, None included, joins the result with
                     // AND.
                     default:
-                        if (flag)
+                        if (replaceResult)
                         {
                             returnValue = condition.DoMatch(item);
                         }
@@ -641,7 +641,7 @@ namespace Janus.Windows.TimeLine
                 }
                 // Only the first subcondition can replace the result; every later one combines
                 // with it.
-                flag = false;
+                replaceResult = false;
             }
 
             if (this.negation)

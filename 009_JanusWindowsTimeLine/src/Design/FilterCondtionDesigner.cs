@@ -205,9 +205,9 @@ namespace Janus.Windows.TimeLine.Design
 						bool intersect = false;
 						// The selected span starts where the text up to it ends and runs
 						// for the length of the selected condition's text.
-						string text1 = condition.ToString(selectedCondition, ref intersect);
+						string textBefore = condition.ToString(selectedCondition, ref intersect);
 						string selectedText = this.selectedCondition.ToString();
-						f.SetMeasurableCharacterRanges(new CharacterRange[] { new CharacterRange(text1.Length, selectedText.Length) });
+						f.SetMeasurableCharacterRanges(new CharacterRange[] { new CharacterRange(textBefore.Length, selectedText.Length) });
 						Region[] regions = e.Graphics.MeasureCharacterRanges(text, this.Font, textRect, f);
 						f.Dispose();
 						e.Graphics.FillRegion(SystemBrushes.Highlight, regions[0]);
@@ -219,12 +219,12 @@ namespace Janus.Windows.TimeLine.Design
 					}
 				}
 			} else {
-			    System.Drawing.StringFormat f1=new StringFormat();
-				f1.LineAlignment = StringAlignment.Center;
-				f1.Alignment = StringAlignment.Center;
+			    System.Drawing.StringFormat f=new StringFormat();
+				f.LineAlignment = StringAlignment.Center;
+				f.Alignment = StringAlignment.Center;
 			    string text = "Click the ... button to build your condition";
 			    brush = new SolidBrush(this.ForeColor);
-			    e.Graphics.DrawString(text, this.Font, brush, rect, f1);
+			    e.Graphics.DrawString(text, this.Font, brush, rect, f);
 			    brush.Dispose();
 			}
 		}
