@@ -389,34 +389,34 @@ namespace Janus.Windows.TimeLine
 				{
 				case TimeLineInterval.Second:
 				{
-					time = baseTime.AddSeconds((double) (1 * timescale.Count));
+					time = baseTime.AddSeconds(1 * timescale.Count);
 					incrementColWidth = ((float)timescale.Count / (float)colDurationSeconds) * colWidth;
 					showWeeks = false;
 					break;
 				}
 				case TimeLineInterval.Minute:
 				{
-					time = baseTime.AddMinutes((double) (1 * timescale.Count));
+					time = baseTime.AddMinutes(1 * timescale.Count);
 					incrementColWidth = ((float)(60 * timescale.Count) / (float)colDurationSeconds) * colWidth;
 					showWeeks = false;
 					break;
 				}
 				case TimeLineInterval.Hour:
 				{
-					time = baseTime.AddHours((double) (1 * timescale.Count));
+					time = baseTime.AddHours(1 * timescale.Count);
 					incrementColWidth = ((float)(3600 * timescale.Count) / (float)colDurationSeconds) * colWidth;
 					showWeeks = false;
 					break;
 				}
 				case TimeLineInterval.Day:
 				{
-					time = baseTime.AddDays((double) (1 * timescale.Count));
+					time = baseTime.AddDays(1 * timescale.Count);
 					incrementColWidth = ((float)(86400 * timescale.Count) / (float)colDurationSeconds) * colWidth;
 					break;
 				}
 				case TimeLineInterval.Week:
 				{
-					time = baseTime.AddDays((double) (7 * timescale.Count));
+					time = baseTime.AddDays(7 * timescale.Count);
 					incrementColWidth = ((float)(604800 * timescale.Count) / (float)colDurationSeconds) * colWidth;
 					break;
 				}
@@ -778,7 +778,7 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 			}
-			this.DrawUpperTierLabels(graphics, timescale, startDateTime, clipRectangle, format, formatStyle, drawStartOfTiers, drawNewTimes, (float) this.intervalWidth);
+			this.DrawUpperTierLabels(graphics, timescale, startDateTime, clipRectangle, format, formatStyle, drawStartOfTiers, drawNewTimes, this.intervalWidth);
 			Pen pen = null;
 			if (themed)
 			{
