@@ -18,7 +18,7 @@ namespace Janus.Windows.ExplorerBar.Design
 	}
 
 	/// <summary>The layout manager page of the groups designer.</summary>
-	internal class JNSE : UserControl, IExplorerBarEditorPage
+	internal class LayoutManagerPage : UserControl, IExplorerBarEditorPage
 	{
 		public ExplorerBar ExplorerBar { get; set; }
 
