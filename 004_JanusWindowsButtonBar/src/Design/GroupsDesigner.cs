@@ -1178,7 +1178,7 @@ namespace Janus.Windows.ButtonBar.Design
 					switch (previousTab.Name)
 					{
 						case "classicIntefaceTabPage":
-							CurrentPanel = new JNSF();
+							CurrentPanel = new LayoutManagerPage();
 							break;
                        
 						case "propertiesTabPage":

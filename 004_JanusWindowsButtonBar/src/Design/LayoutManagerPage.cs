@@ -9,7 +9,7 @@ namespace Janus.Windows.ButtonBar.Design
   using Janus.Windows.ButtonBar.Internal;
   using System.Xml.Serialization;
 
-  internal class JNSF : UserControl, IButtonBarEditorPage
+  internal class LayoutManagerPage : UserControl, IButtonBarEditorPage
   {
     #region  Designer-Generated Code 
     private ImageList imageList;
@@ -29,7 +29,7 @@ namespace Janus.Windows.ButtonBar.Design
     private Button newLayoutButton;
     private Button useLayoutButton;
     private IContainer components;
-    internal JNSF()
+    internal LayoutManagerPage()
     {
       InitializeComponent();
     }
@@ -45,7 +45,7 @@ namespace Janus.Windows.ButtonBar.Design
     private void InitializeComponent()
     {
       this.components = new Container();
-      ResourceManager resources = new ResourceManager(typeof(Janus.Windows.ButtonBar.Design.JNSF));
+      ResourceManager resources = new ResourceManager(typeof(Janus.Windows.ButtonBar.Design.LayoutManagerPage));
       this.imageList = new ImageList(this.components);
       this.saveFileDialog = new SaveFileDialog();
       this.toolBar = new ToolBar();
