@@ -159,7 +159,7 @@ namespace Janus.Windows.ButtonBar
 
 		private Size largeImageSize = Size.Empty;
 
-		private JNSM			objectMonitor = new JNSM();
+		private ObjectMonitor			objectMonitor = new ObjectMonitor();
 
 		private bool			shadowOnHover = false;
 

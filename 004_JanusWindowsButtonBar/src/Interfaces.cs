@@ -32,7 +32,7 @@ namespace Janus.Windows.ButtonBar
 	/// <summary>
 	/// The object a ButtonBar keeps as its objectMonitor; nothing is asked of it.
 	/// </summary>
-	internal class JNSM
+	internal class ObjectMonitor
 	{
 	}
 }
