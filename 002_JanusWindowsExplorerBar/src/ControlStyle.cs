@@ -1041,36 +1041,36 @@ namespace Janus.Windows.ExplorerBar
 			// The first stripe is half the given length and forced odd so the arrow has a
 			// single-pixel tip; for a length of 16 the stripe is 8, becomes 7, and the arrow is 4
 			// rows high.
-			int num = stripeLength / 2;
-			if ((num % 2) == 0)
+			int stripe = stripeLength / 2;
+			if ((stripe % 2) == 0)
 			{
-				num--;
+				stripe--;
 			}
-			int num2 = (num / 2) + 1;
+			int rows = (stripe / 2) + 1;
 			int y;
 			if (direction > 0)
 			{
-				y = bounds.Top + ((bounds.Height - num2) / 2);
+				y = bounds.Top + ((bounds.Height - rows) / 2);
 			}
 			else
 			{
-				y = (bounds.Top + ((bounds.Height - num2) / 2)) + (num2 - 1);
+				y = (bounds.Top + ((bounds.Height - rows) / 2)) + (rows - 1);
 			}
-			int x = bounds.Left + ((bounds.Width - num) / 2);
-			while (num >= 0)
+			int x = bounds.Left + ((bounds.Width - stripe) / 2);
+			while (stripe >= 0)
 			{
 				// A one-pixel row is drawn as a two-pixel line reaching back one row so the tip
 				// stays visible.
-				if (num == 1)
+				if (stripe == 1)
 				{
 					graphics.DrawLine(pen, x, y - direction, x, y);
 				}
 				else
 				{
-					graphics.DrawLine(pen, x, y, (x + num) - 1, y);
+					graphics.DrawLine(pen, x, y, (x + stripe) - 1, y);
 				}
 				x++;
-				num -= 2;
+				stripe -= 2;
 				y += direction;
 			}
 		}
@@ -1081,34 +1081,34 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		private void DrawVerticalScrollButtonTriangle(System.Drawing.Graphics graphics, int stripeLength, System.Drawing.Rectangle bounds, int direction, System.Drawing.Pen pen)
 		{
-			int num = stripeLength / 2;
-			if ((num % 2) == 0)
+			int stripe = stripeLength / 2;
+			if ((stripe % 2) == 0)
 			{
-				num--;
+				stripe--;
 			}
-			int num2 = (num / 2) + 1;
+			int rows = (stripe / 2) + 1;
 			int x;
 			if (direction > 0)
 			{
-				x = bounds.Left + ((bounds.Width - num2) / 2);
+				x = bounds.Left + ((bounds.Width - rows) / 2);
 			}
 			else
 			{
-				x = (bounds.Left + ((bounds.Width - num2) / 2)) + (num2 - 1);
+				x = (bounds.Left + ((bounds.Width - rows) / 2)) + (rows - 1);
 			}
-			int y = bounds.Top + ((bounds.Height - num) / 2);
-			while (num >= 0)
+			int y = bounds.Top + ((bounds.Height - stripe) / 2);
+			while (stripe >= 0)
 			{
-				if (num == 1)
+				if (stripe == 1)
 				{
 					graphics.DrawLine(pen, x - direction, y, x, y);
 				}
 				else
 				{
-					graphics.DrawLine(pen, x, y, x, (y + num) - 1);
+					graphics.DrawLine(pen, x, y, x, (y + stripe) - 1);
 				}
 				x += direction;
-				num -= 2;
+				stripe -= 2;
 				y++;
 			}
 		}

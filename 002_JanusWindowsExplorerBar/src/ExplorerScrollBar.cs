@@ -627,25 +627,25 @@ namespace Janus.Windows.ExplorerBar
 		/// </summary>
 		private void RaiseScroll(int areaIndex)
         {
-			int num = this.currentValue;
+			int newValue = this.currentValue;
 			ScrollEventArgs scrollEventArgs;
 			switch(areaIndex)
 			{
 			case 0:
-				num = this.ClampValue(this.currentValue - this.smallChange);
-				scrollEventArgs = new ScrollEventArgs(ScrollEventType.SmallDecrement, num);
+				newValue = this.ClampValue(this.currentValue - this.smallChange);
+				scrollEventArgs = new ScrollEventArgs(ScrollEventType.SmallDecrement, newValue);
 				break;
 			case 4:
-				num = this.ClampValue(this.currentValue + this.smallChange);
-				scrollEventArgs = new ScrollEventArgs(ScrollEventType.SmallIncrement, num);
+				newValue = this.ClampValue(this.currentValue + this.smallChange);
+				scrollEventArgs = new ScrollEventArgs(ScrollEventType.SmallIncrement, newValue);
 				break;
 			case 1:
-				num = this.ClampValue(this.currentValue - this.largeChange);
-				scrollEventArgs = new ScrollEventArgs(ScrollEventType.LargeDecrement, num);
+				newValue = this.ClampValue(this.currentValue - this.largeChange);
+				scrollEventArgs = new ScrollEventArgs(ScrollEventType.LargeDecrement, newValue);
 				break;
 			case 3:
-				num = this.ClampValue(this.currentValue + this.largeChange);
-				scrollEventArgs = new ScrollEventArgs(ScrollEventType.LargeIncrement, num);
+				newValue = this.ClampValue(this.currentValue + this.largeChange);
+				scrollEventArgs = new ScrollEventArgs(ScrollEventType.LargeIncrement, newValue);
 				break;
 			case 2:
 				scrollEventArgs = new ScrollEventArgs(ScrollEventType.ThumbTrack, this.currentValue);
