@@ -2004,10 +2004,10 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		private DateElement GetElementAt(int a,int b)
 		{
-			bool flag=false; // MarkNext
+			bool markNext=false;
 			foreach(DateElement cfrom in elements)
 			{
-				if(flag && cfrom.IsEditable())
+				if(markNext && cfrom.IsEditable())
 				{
 					return cfrom;
 				}
@@ -2017,7 +2017,7 @@ namespace Janus.Windows.CalendarCombo
 					{
 						return cfrom;
 					}
-					flag=true;
+					markNext=true;
 				}
 			}
 			if(GetCurrentElement()!=null)
@@ -2085,13 +2085,13 @@ namespace Janus.Windows.CalendarCombo
 		{
 			if(elements!=null)
 			{
-				bool flag=false;
+				bool mark=false;
 				for(int i=elements.Length-1; i>=0;i--)
 				{
 					DateElement jClosed = elements[i];
 					if(jClosed.IsEditable())
 					{
-						if(flag)
+						if(mark)
 						{
 							SetCurrentElement(jClosed);
 							return;
@@ -2099,7 +2099,7 @@ namespace Janus.Windows.CalendarCombo
 					}
 					if(jClosed==currentElement)
 					{
-						flag=true;
+						mark=true;
 					}
 				}
 			}

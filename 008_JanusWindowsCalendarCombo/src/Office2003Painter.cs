@@ -51,27 +51,26 @@ namespace Janus.Windows.CalendarCombo
 		{
 			// A zero window handle opens the theme data without tying it to any window.
 			IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "BUTTON");
-			int color4 = NativeMethods.GetThemeSysColor(hTheme, 15);
-			ButtonFace = ColorTranslator.FromOle(color4);
-			color4 = NativeMethods.GetThemeSysColor(hTheme, 18);
+			int oleColor = NativeMethods.GetThemeSysColor(hTheme, 15);
+			ButtonFace = ColorTranslator.FromOle(oleColor);
+			oleColor = NativeMethods.GetThemeSysColor(hTheme, 18);
 			HighLight = highLightColor;
-			// color4 is reused as the output buffer, so if the call fails the previous system
+			// oleColor is reused as the output buffer, so if the call fails the previous system
 			// color value carries over into ThemeBorder.
-			NativeMethods.GetThemeColor(hTheme, 1, 1, 3822, ref color4);
-			ThemeBorder = ColorTranslator.FromOle(color4);
-			NativeMethods.GetThemeColor(hTheme, 1, 1, 3823, ref color4);
-			ThemeAccent = ColorTranslator.FromOle(color4);
+			NativeMethods.GetThemeColor(hTheme, 1, 1, 3822, ref oleColor);
+			ThemeBorder = ColorTranslator.FromOle(oleColor);
+			NativeMethods.GetThemeColor(hTheme, 1, 1, 3823, ref oleColor);
+			ThemeAccent = ColorTranslator.FromOle(oleColor);
 			LightColor = SystemColors.ControlLightLight;
 			DarkColor = SystemColors.ControlDark;
-			int num5 = NativeMethods.GetThemeSysColor(hTheme, 13);
-			Color color5 = ColorTranslator.FromOle(num5);
+			Color schemeColor = ColorTranslator.FromOle(NativeMethods.GetThemeSysColor(hTheme, 13));
 			// The handle is closed before the scheme is matched, because from here on only plain
 			// color values are used.
 			NativeMethods.CloseThemeData(ref hTheme);
 			oliveTheme = false;
 			// One of three known system colors picks a matching gradient and selection set; any
 			// other value leaves those fields at their default empty color.
-			if (color5.R == 0x31 && color5.G == 0x6a && color5.B == 0xc5)
+			if (schemeColor.R == 0x31 && schemeColor.G == 0x6a && schemeColor.B == 0xc5)
 			{
 				GradientBegin = Color.FromArgb(0xdf, 0xed, 0xff);
 				GradientEnd = Color.FromArgb(0x7b, 0xa4, 0xe0);
@@ -79,7 +78,7 @@ namespace Janus.Windows.CalendarCombo
 				SelectionMiddle = Color.FromArgb(0x9e, 190, 0xf5);
 				SelectionSide = Color.FromArgb(0x6a, 140, 0xcb);
 			}
-			else if (color5.R == 0x93 && color5.G == 160 && color5.B == 0x70)
+			else if (schemeColor.R == 0x93 && schemeColor.G == 160 && schemeColor.B == 0x70)
 			{
 				GradientBegin = Color.FromArgb(0xf4, 0xf7, 0xde);
 				GradientEnd = Color.FromArgb(0xb5, 0xc4, 0x8f);
@@ -89,7 +88,7 @@ namespace Janus.Windows.CalendarCombo
 				SelectionMiddle = Color.FromArgb(0xd9, 0xd9, 0xa7);
 				SelectionSide = Color.FromArgb(0x60, 0x80, 0x58);
 			}
-			else if (color5.R == 0xb2 && color5.G == 180 && color5.B == 0xbf)
+			else if (schemeColor.R == 0xb2 && schemeColor.G == 180 && schemeColor.B == 0xbf)
 			{
 				GradientBegin = Color.FromArgb(0xf5, 0xf6, 0xfc);
 				GradientEnd = Color.FromArgb(0x93, 0x91, 0xb0);
@@ -130,19 +129,18 @@ namespace Janus.Windows.CalendarCombo
 
 				if (ApplyThemedStyle())
 				{
-					IntPtr num = NativeMethods.OpenThemeData(IntPtr.Zero, "TOOLBAR");
-					int num5 = NativeMethods.GetThemeSysColor(num, 13);
-					Color color5 = ColorTranslator.FromOle(num5);
-					NativeMethods.CloseThemeData(ref num);
+					IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, "TOOLBAR");
+					Color schemeColor = ColorTranslator.FromOle(NativeMethods.GetThemeSysColor(hTheme, 13));
+					NativeMethods.CloseThemeData(ref hTheme);
 					// The handle is cleared after closing so it is not reused.
-					num = IntPtr.Zero;
-					if (color5.R == 0x31 && color5.G == 0x6a && color5.B == 0xc5)
+					hTheme = IntPtr.Zero;
+					if (schemeColor.R == 0x31 && schemeColor.G == 0x6a && schemeColor.B == 0xc5)
 						return true;
 
-					if (color5.R == 0x93 && color5.G == 160 && color5.B == 0x70)
+					if (schemeColor.R == 0x93 && schemeColor.G == 160 && schemeColor.B == 0x70)
 						return true;
 
-					if (color5.R == 0xb2 && color5.G == 180 && color5.B == 0xbf)
+					if (schemeColor.R == 0xb2 && schemeColor.G == 180 && schemeColor.B == 0xbf)
 						return true;
 				}
 
@@ -194,10 +192,10 @@ namespace Janus.Windows.CalendarCombo
 
 		private static bool ApplyThemedStyle()
 		{
-			int num = NativeMethods.GetThemeAppProperties();
+			int appProperties = NativeMethods.GetThemeAppProperties();
 			// Bit 1 of the application theme properties enables visual styles for non-client
 			// areas; both that bit and an active app theme are required.
-			bool nonClientThemed = (num & 1) != 0x0;
+			bool nonClientThemed = (appProperties & 1) != 0x0;
 			return nonClientThemed && NativeMethods.IsAppThemed();
 		}
 

@@ -30,19 +30,19 @@ namespace Janus.Windows.CalendarCombo
 			if (hTheme == IntPtr.Zero)
 				return false;
 
-			int color4 = 0;
+			int oleColor = 0;
 
-			ColorTranslator.FromOle(color4);
+			ColorTranslator.FromOle(oleColor);
 			Color color = Color.Empty;
 			if (pressed)
 			{
-				NativeMethods.GetThemeColor(hTheme, 1, 1, 3801, ref color4);
-				color = ColorTranslator.FromOle(color4);
+				NativeMethods.GetThemeColor(hTheme, 1, 1, 3801, ref oleColor);
+				color = ColorTranslator.FromOle(oleColor);
 			}
 			else
 			{
-				NativeMethods.GetThemeColor(hTheme, 1, 4, 3801, ref color4);
-				color = ColorTranslator.FromOle(color4);
+				NativeMethods.GetThemeColor(hTheme, 1, 4, 3801, ref oleColor);
+				color = ColorTranslator.FromOle(oleColor);
 			}
 
 
@@ -251,16 +251,16 @@ namespace Janus.Windows.CalendarCombo
 
 				// The native text call draws with the font selected into the device context, so a
 				// GDI font handle is made and selected for it.
-				IntPtr ptr = font.ToHfont();
+				IntPtr hFont = font.ToHfont();
 
-				IntPtr num = NativeMethods.SelectObject(hdc, ptr);
-				int num4 = 0x25;
+				IntPtr oldFont = NativeMethods.SelectObject(hdc, hFont);
+				int textFlags = 0x25;
 
-				NativeMethods.DrawThemeText(hTheme, hdc, 1, iState, text, text.Length, num4, 0, rect);
+				NativeMethods.DrawThemeText(hTheme, hdc, 1, iState, text, text.Length, textFlags, 0, rect);
 				// The old font is selected back before the new one is deleted; deleting a handle
 				// still selected in the context would fail.
-				NativeMethods.SelectObject(hdc, num);
-				NativeMethods.DeleteObject(ptr);
+				NativeMethods.SelectObject(hdc, oldFont);
+				NativeMethods.DeleteObject(hFont);
 			}
 
 			SecurityPermission protectedState = new SecurityPermission(SecurityPermissionFlag.UnmanagedCode);
