@@ -1131,11 +1131,10 @@ namespace Janus.Windows.ExplorerBar
             if (this.activeItem != null)
             {
                 // The embedded container first gets the chance to move focus backward among its
-                // own controls. If it does, the bar focus is left unchanged. Form must be
-                // a ContainerControl for this cast.
+                // own controls. If it does, the bar focus is left unchanged.
                 if (activeItem.ContainerControl != null)
                 {
-                    Control back = GetActiveControl(((ContainerControl)Form).ActiveControl);
+                    Control back = GetActiveControl(Form.ActiveControl);
                     if (activeItem.ContainerControl.SelectNextControl(back, false, true, true, false))
                         return false;
                 }
@@ -1150,7 +1149,7 @@ namespace Janus.Windows.ExplorerBar
 
                 if (activeGroup.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
+                    Control old = GetActiveControl(Form.ActiveControl);
                     if(activeGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
                         return false;
                 }
@@ -1256,7 +1255,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 if (activeItem.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
+                    Control old = GetActiveControl(Form.ActiveControl);
                     // Returns true when the embedded container moved focus among its own controls.
                     if (activeItem.ContainerControl.SelectNextControl(old, true, true, true, false))
                         return true;
@@ -1269,7 +1268,7 @@ namespace Janus.Windows.ExplorerBar
                 groupindex = this.activeGroup;
                 if (activeGroup.ContainerControl != null)
                 {
-                    Control old = GetActiveControl(((ContainerControl)Form).ActiveControl);
+                    Control old = GetActiveControl(Form.ActiveControl);
                     if (activeGroup.ContainerControl.SelectNextControl(old, true, true, true, false)) return true;
                 }
             }

@@ -110,7 +110,7 @@ namespace Janus.Windows.ExplorerBar
 		
 				gImgComplete.Clip = clientRegion;
 
-				Rectangle tmpRect = new Rectangle( this.ClientRectangle.Left, (int)(group.HeaderBounds.Bottom), ClientRectangle.Width, imgGroup.Height);
+				Rectangle tmpRect = new Rectangle( this.ClientRectangle.Left, group.HeaderBounds.Bottom, ClientRectangle.Width, imgGroup.Height);
 			
 		
 				// Collapse: each frame moves the group image up 15 px. The loop ends on the frame
@@ -127,7 +127,7 @@ namespace Janus.Windows.ExplorerBar
 							group._collapsed = false;
 							// The last frame snaps to the header bottom minus the client height
 							// plus 1, instead of taking another 15 px step past it.
-							tmpRect.Y = (int)(group.HeaderBounds.Bottom - group.ContainerBounds.Height + 1);
+							tmpRect.Y = group.HeaderBounds.Bottom - group.ContainerBounds.Height + 1;
 						
 							shouldStop = false;
 						}
@@ -136,7 +136,7 @@ namespace Janus.Windows.ExplorerBar
 						// the sliding group image over it. The whole frame then goes to gb in one
 						// call, so no half-drawn frame reaches the screen.
 						this.DrawBackground( gImgComplete, actualTotalRect);
-						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.HeaderBounds.Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, group.HeaderBounds.Bottom, tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
@@ -225,12 +225,12 @@ namespace Janus.Windows.ExplorerBar
 						tmpRect.Y = tmpRect.Y + 15;
 						if(dlargo + 15 >= group.ContainerBounds.Height)
 						{
-							tmpRect.Y  = (int)(imgstarty + group.ContainerBounds.Height);
+							tmpRect.Y  = imgstarty + group.ContainerBounds.Height;
 							shouldStop = false;
 						}
 						dlargo += 15;
 						this.DrawBackground(gImgComplete, actualTotalRect);
-						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, (int)(group.HeaderBounds.Bottom), tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
+						gImgComplete.DrawImage( imgGroup, tmpRect, tmpRect.Left, group.HeaderBounds.Bottom, tmpRect.Width, tmpRect.Height, GraphicsUnit.Pixel );
 						gb.DrawImageUnscaled(imgComplete,0,0);
 					}
 				}
@@ -581,10 +581,10 @@ namespace Janus.Windows.ExplorerBar
             switch (themeStyle)
             {
                 case BackgroundThemeStyle.ControlBackground:
-                    ((VisualRenderer)this.themeBuilder).DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
+                    this.themeBuilder.DrawControlBackground(dc, rectGradient, rectFill, visualStyle);
                     break;
                 case BackgroundThemeStyle.Items:
-                    ((VisualRenderer)this.themeBuilder).PaintItemBackground(dc, rectGradient, rectFill, visualStyle, selected, focused);
+                    this.themeBuilder.PaintItemBackground(dc, rectGradient, rectFill, visualStyle, selected, focused);
                     break;
                 case BackgroundThemeStyle.GroupHeader:
                 case BackgroundThemeStyle.SpecialGroupHeader:
@@ -601,14 +601,14 @@ namespace Janus.Windows.ExplorerBar
 
                     if (themeStyle == BackgroundThemeStyle.SpecialGroupHeader)
                     {
-                        ((VisualRenderer)this.themeBuilder).PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
+                        this.themeBuilder.PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
                     }
                     else
-                       ((VisualRenderer)this.themeBuilder).PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
+                       this.themeBuilder.PaintHeaderBackground(dc, rectGradient, rectGradient, visualStyle);
                     break;
                 
                 case BackgroundThemeStyle.GroupHeaderInverted:
-                    ((VisualRenderer)this.themeBuilder).DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
+                    this.themeBuilder.DrawInvertedHeader(dc, rectGradient, false, ctrlPressed, selected, enabled);
                     break;
             }
         }

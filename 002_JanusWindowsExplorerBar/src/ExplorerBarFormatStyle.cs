@@ -648,7 +648,7 @@ namespace Janus.Windows.ExplorerBar
             }
             set
             {
-                if ((object)value !=  font)
+                if (value !=  font)
                 {
                     font =  value;
                     OnStyleChanged();

@@ -1071,7 +1071,7 @@ namespace Janus.Windows.ExplorerBar.Design
                 switch (prev.Name)
                 {
                     case "layoutManager":
-                        this.Editor = (IExplorerBarEditorPage)new LayoutManagerPage();
+                        this.Editor = new LayoutManagerPage();
                         break;
                     case "basic":
                         // Returning to Groups reloads the tree and the layout list, which the
