@@ -617,7 +617,7 @@ namespace Janus.Windows.ButtonBar
 			{
 				// Compares by reference, so assigning an equal but distinct Font still replaces it
 				// and repaints.
-				if ((object) value == (object) this.font) return;
+				if (value == this.font) return;
 			    this.font = value;
 			    this.InvalidateOwner();
 			}
@@ -1064,11 +1064,11 @@ namespace Janus.Windows.ButtonBar
 					if (this.BackColor.IsEmpty)
 						brush = new System.Drawing.SolidBrush(Color.Empty);
 					else
-						brush = new System.Drawing.SolidBrush(Color.FromArgb(this.GetAlphaValue(this.alpha, this.backColorAlphaMode), (Color) this.BackColor));
+						brush = new System.Drawing.SolidBrush(Color.FromArgb(this.GetAlphaValue(this.alpha, this.backColorAlphaMode), this.BackColor));
 				}
 				else
 				{
-					brush = new System.Drawing.SolidBrush(this.BlendColors(this.EffectiveBlendColor, (Color)this.BackColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
+					brush = new System.Drawing.SolidBrush(this.BlendColors(this.EffectiveBlendColor, this.BackColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
 				}
 			}
 
@@ -1111,11 +1111,11 @@ namespace Janus.Windows.ButtonBar
 						
 						// The solid colour takes its alpha from the back alpha mode. For example,
 						// UseAlpha with Alpha 128 gives a half-transparent back colour.
-						this.backBrush = new System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(this.GetAlphaValue(this.alpha, this.backColorAlphaMode), (Color) this.BackColor));
+						this.backBrush = new System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(this.GetAlphaValue(this.alpha, this.backColorAlphaMode), this.BackColor));
 					}
 					else
 					{
-						this.backBrush = new System.Drawing.SolidBrush(this.BlendColors(this.EffectiveBlendColor, (Color)this.BackColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
+						this.backBrush = new System.Drawing.SolidBrush(this.BlendColors(this.EffectiveBlendColor, this.BackColor, this.EffectiveBlend, this.alpha, this.backColorAlphaMode));
 					}
 				}
 			}

@@ -42,8 +42,8 @@ namespace Janus.Windows.ButtonBar.Internal
       {
         screenDC = NativeMethods.GetDC(NativeMethods.GetDesktopWindow());
         graphics = Graphics.FromHdc(screenDC);
-        background = CaptureArea(screenDC, (int)location.X, (int)location.Y, bounds.Width, bounds.Height);
-        graphics.DrawImageUnscaled(image, (int)location.X, (int)location.Y);
+        background = CaptureArea(screenDC, location.X, location.Y, bounds.Width, bounds.Height);
+        graphics.DrawImageUnscaled(image, location.X, location.Y);
       }
       finally
       {
