@@ -334,7 +334,7 @@ namespace Janus.Windows.ButtonBar
 			StringFormat sf1 = new StringFormat();
 			sf1.Alignment = StringAlignment.Center;
 			sf1.LineAlignment = StringAlignment.Center;
-			int maxX, maxWidth, maxHeight;
+			int maxX, lineHeight, maxHeight;
 			int currY = this.clientArea.Top;
 			Font ft1 = null;
 			if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
@@ -350,41 +350,41 @@ namespace Janus.Windows.ButtonBar
 			if( this.firstVisibleItem == null )
 				return;
 
-			int size1, size2;
+			int index, imageWidth;
 			Size size;
-			int wid, currWidth;
+			int itemHeight, currWidth;
 			ButtonBarItem item;
 			Rectangle rect1, rect2;
-			int maxWidth1;
+			int previousIndex;
 			ArrayList list1;
-			int size3;
+			int width;
 			ButtonBarItem tempItem;
 			Font ft;
 			int currPos;
 			ButtonBarItem item1;
 			Font ft2;
-			int maxX1, currY1;
+			int topSpace, lastTopSpace;
 			if( group.View == ButtonBarView.LargeIcons )
 			{
-				size2 = 32;
+				imageWidth = 32;
 				maxHeight = 32;
-				maxWidth = (int)f2.GetFont(this.Font).GetHeight( g );
+				lineHeight = (int)f2.GetFont(this.Font).GetHeight( g );
 				// Vertical centring of icon + 3 + two caption lines, e.g. (100 - (32 + 3 + 26)) /
 				// 2 = 19.
-				currY = ( this.clientArea.Height - ( maxHeight + 3 + maxWidth * 2 ) ) / 2;
+				currY = ( this.clientArea.Height - ( maxHeight + 3 + lineHeight * 2 ) ) / 2;
 				maxX = this.clientArea.Left + 12;
-				for( size1 = this.firstVisibleItem.Index; size1 < group.Items.Count; size1++ )
+				for( index = this.firstVisibleItem.Index; index < group.Items.Count; index++ )
 				{
-					item = group.Items[size1];
+					item = group.Items[index];
 					if( item.Visible )
 					{
 						f3 = f2.Merge(item.FormatStyle);
 						ft1 = f3.GetFont(this.Font);
 						size = GetItemImageSize( item );
-						size2 = size.Width;
+						imageWidth = size.Width;
 						maxHeight = size.Height;
 
-						rect1 = new Rectangle( maxX, currY, size2, maxHeight );
+						rect1 = new Rectangle( maxX, currY, imageWidth, maxHeight );
 						rect1.Inflate( 2, 2 );
 						item.Boundaries = rect1;
 						// Caption box is 10 px wider than the client area on each side. Its height
@@ -403,17 +403,17 @@ namespace Janus.Windows.ButtonBar
 				if( this.firstVisibleItem.Index > 0 )
 				{
 					maxX = this.firstVisibleItem.TextBounds.Left - 5;
-					for( maxWidth1 = this.firstVisibleItem.Index - 1; maxWidth1 >= 0; maxWidth1-- )
+					for( previousIndex = this.firstVisibleItem.Index - 1; previousIndex >= 0; previousIndex-- )
 					{
-						item = group.Items[maxWidth1];
+						item = group.Items[previousIndex];
 						if( item.Visible )
 						{
 							Size size4 = GetItemImageSize( item );
-							size3 = size4.Width + 4;
+							width = size4.Width + 4;
 							maxHeight = size4.Height;
-							maxX = maxX - ( size3 + 20 );
+							maxX = maxX - ( width + 20 );
 
-							Rectangle rect3 = new Rectangle( maxX + 10, currY, size3, maxHeight );
+							Rectangle rect3 = new Rectangle( maxX + 10, currY, width, maxHeight );
 							rect3.Inflate( 0, 2 );
 							item.Boundaries = rect3;
 							Rectangle rect4 = new Rectangle( maxX, item.Boundaries.Bottom, item.Boundaries.Width + 20, this.clientArea.Bottom - item.Boundaries.Bottom );
@@ -427,11 +427,11 @@ namespace Janus.Windows.ButtonBar
 			else
 			{
 				sf1.FormatFlags |= StringFormatFlags.NoWrap;
-				maxWidth1 = 0;
+				width = 0;
 				list1 = new ArrayList();
-				for( size3 = this.firstVisibleItem.Index; size3 < group.Items.Count; size3++ )
+				for( index = this.firstVisibleItem.Index; index < group.Items.Count; index++ )
 				{
-					tempItem = group.Items[size3];
+					tempItem = group.Items[index];
 					if( tempItem.Visible )
 					{
 						f3 = f2.Merge(tempItem.FormatStyle);
@@ -445,24 +445,24 @@ namespace Janus.Windows.ButtonBar
 							currWidth += (int)g.MeasureString( tempItem.Text, ft, 0, sf1 ).Width + 3;
 						}
 						tempItem.TextBoundsW = 0;
-						wid = this.MeasureItemHeight( g, tempItem, f3 );
+						itemHeight = this.MeasureItemHeight( g, tempItem, f3 );
 						// When an item would cross clientArea.Bottom, the column closes and a new one
 						// starts one column width to the right. Every item in the closed column
 						// gets the column's widest width.
-						if( wid + currY > this.clientArea.Bottom )
+						if( itemHeight + currY > this.clientArea.Bottom )
 						{
-							maxX += maxWidth1;
+							maxX += width;
 							currY = this.clientArea.Top;
 							foreach( ButtonBarItem iter in list1 )
 							{
-								iter.TextBoundsW = maxWidth1;
+								iter.TextBoundsW = width;
 							}
-							maxWidth1 = currWidth;
+							width = currWidth;
 							list1.Clear();
 						}
-						if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
-						tempItem.Boundaries = new Rectangle( maxX, currY, currWidth, wid );
-						currY = currY + wid;
+						if( currWidth > width ) width = currWidth;
+						tempItem.Boundaries = new Rectangle( maxX, currY, currWidth, itemHeight );
+						currY = currY + itemHeight;
 						list1.Add( tempItem );
 
 						// A derived style is disposed only when GetStyle returned a new object. f2
@@ -475,14 +475,14 @@ namespace Janus.Windows.ButtonBar
 
 				foreach( ButtonBarItem iter in list1 )
 				{
-					iter.TextBoundsW = maxWidth1;
+					iter.TextBoundsW = width;
 				}
 
 				list1.Clear();
 
 				if( this.firstVisibleItem.Index > 0 )
 				{
-					maxWidth1 = 0;
+					width = 0;
 					currY = this.clientArea.Bottom;
 					maxX = this.clientArea.Left;
 					for( currPos = this.firstVisibleItem.Index - 1; currPos >= 0; currPos-- )
@@ -498,29 +498,29 @@ namespace Janus.Windows.ButtonBar
 								ft2 = f3.GetFont(this.Font);
 								currWidth += (int)g.MeasureString( item1.Text, ft2, 0, sf1 ).Width + 3;
 							}
-							if( currWidth > maxWidth1 ) maxWidth1 = currWidth;
+							if( currWidth > width ) width = currWidth;
 							item1.TextBoundsW = 0;
-							wid = this.MeasureItemHeight( g, item1, f3 );
-							currY = currY - wid;
-							item1.Boundaries = new Rectangle( maxX, currY, currWidth, wid );
+							itemHeight = this.MeasureItemHeight( g, item1, f3 );
+							currY = currY - itemHeight;
+							item1.Boundaries = new Rectangle( maxX, currY, currWidth, itemHeight );
 							list1.Add( item1 );
                             // The check assumes the next item is as tall as this one. The column
                             // closes once another item of that height would cross clientArea.Top.
-                            if (currY - wid < this.clientArea.Top)
+                            if (currY - itemHeight < this.clientArea.Top)
                             {
-                                maxX -= maxWidth1;
-                                maxX1 = currY - this.clientArea.Top;
+                                maxX -= width;
+                                topSpace = currY - this.clientArea.Top;
                                 foreach (ButtonBarItem iter in list1)
                                 {
-                                    iter.TextBoundsW = maxWidth1;
+                                    iter.TextBoundsW = width;
                                     // A closed column is moved left by its own width and up by its
                                     // unused top space, so it starts at clientArea.Top. Columns before firstVisibleItem
                                     // therefore pile up leftward from clientArea.Left.
-                                    iter.BoundsX = iter.BoundsX - maxWidth1;
-                                    iter.BoundsY = iter.BoundsY - Math.Abs(maxX1);
+                                    iter.BoundsX = iter.BoundsX - width;
+                                    iter.BoundsY = iter.BoundsY - Math.Abs(topSpace);
                                 }
                                 currY = this.clientArea.Bottom;
-                                maxWidth1 = 0;
+                                width = 0;
                                 list1.Clear();
                             }
 
@@ -531,12 +531,12 @@ namespace Janus.Windows.ButtonBar
 					}
 				}
 
-				currY1 = currY - this.clientArea.Top;
+				lastTopSpace = currY - this.clientArea.Top;
 				foreach( ButtonBarItem iter in list1 )
 				{
-					iter.TextBoundsW = maxWidth1;
-					iter.BoundsX = iter.BoundsX - maxWidth1;
-					iter.BoundsY = iter.BoundsY - Math.Abs(currY1);
+					iter.TextBoundsW = width;
+					iter.BoundsX = iter.BoundsX - width;
+					iter.BoundsY = iter.BoundsY - Math.Abs(lastTopSpace);
 				}
 				list1.Clear();
 			}
@@ -586,22 +586,22 @@ namespace Janus.Windows.ButtonBar
 			sf1.Alignment = StringAlignment.Center;
 			sf1.FormatFlags |= StringFormatFlags.FitBlackBox;
 
-			int size3;
+			int index;
 			Font tempFont;
 			Rectangle tempRect;
-			int size4;
+			int previousIndex;
 			ButtonBarItem iter;
 			Font font;
 			Rectangle tempVisibleRect;
-			int size2, minX;
+			int columnIndex, previousColumnIndex;
 			ButtonBarItem item1;
 			Font ft1;
 			if( this.orientation == ButtonBarOrientation.Vertical )
 			{
 				maxWidth = this.clientArea.Width;
-				for( size3 = this.firstVisibleItem.Index; size3 < group.Items.Count; size3++ )
+				for( index = this.firstVisibleItem.Index; index < group.Items.Count; index++ )
 				{
-					item1 = group.Items[size3];
+					item1 = group.Items[index];
 					if( item1.Visible )
 					{
 						itemStyle = innerStyle.Merge(item1.FormatStyle);
@@ -634,9 +634,9 @@ namespace Janus.Windows.ButtonBar
 				if( this.firstVisibleItem.Index > 0 )
 				{
 					maxY = this.firstVisibleItem.Boundaries.Top;
-					for( size4 = this.firstVisibleItem.Index - 1; size4 >= 0; size4-- )
+					for( previousIndex = this.firstVisibleItem.Index - 1; previousIndex >= 0; previousIndex-- )
 					{
-						iter = group.Items[size4];
+						iter = group.Items[previousIndex];
 						if( iter.Visible )
 						{
 							itemStyle = innerStyle.Merge(iter.FormatStyle);
@@ -679,9 +679,9 @@ namespace Janus.Windows.ButtonBar
 
 				int height = this.clientArea.Top;
 				height += (maxHeight - hei - maxY )/2;
-				for( size2 = this.firstVisibleItem.Index; size2 < group.Items.Count; size2++ )
+				for( columnIndex = this.firstVisibleItem.Index; columnIndex < group.Items.Count; columnIndex++ )
 				{
-					iter = group.Items[size2];
+					iter = group.Items[columnIndex];
 					if( iter.Visible )
 					{
 						itemStyle = innerStyle.Merge(iter.FormatStyle);
@@ -713,9 +713,9 @@ namespace Janus.Windows.ButtonBar
 				if( this.firstVisibleItem.Index > 0 )
 				{
 					maxX = this.firstVisibleItem.Boundaries.Left;
-					for( minX = this.firstVisibleItem.Index - 1; minX >= 0; minX-- )
+					for( previousColumnIndex = this.firstVisibleItem.Index - 1; previousColumnIndex >= 0; previousColumnIndex-- )
 					{
-						item1 = group.Items[minX];
+						item1 = group.Items[previousColumnIndex];
 						if( item1.Visible )
 						{
 							itemStyle = innerStyle.Merge(item1.FormatStyle);
@@ -776,16 +776,16 @@ namespace Janus.Windows.ButtonBar
 					return;
 				}
 
-				int maxX;
+				int y;
 				// Layout starts at firstVisibleItem's top when firstVisibleItem is visible, else at clientArea.Top.
 				if( this.firstVisibleItem == null || !this.firstVisibleItem.Visible )
 				{
 					this.firstVisibleItem = GetFirstVisibleItem(this.activeGroup);
-					maxX = this.clientArea.Top;
+					y = this.clientArea.Top;
 				}
 				else
 				{
-					maxX = this.firstVisibleItem.Boundaries.Top;
+					y = this.firstVisibleItem.Boundaries.Top;
 				}
 
 				if( this.firstVisibleItem == null )
@@ -798,27 +798,27 @@ namespace Janus.Windows.ButtonBar
 					StringFormat sf1 = new StringFormat();
 					sf1.FormatFlags |= StringFormatFlags.NoWrap;
 
-					int maxWidth, fnt1;
-					int wid;
-					for( maxWidth = this.firstVisibleItem.Index; maxWidth < group.Items.Count; maxWidth++ )
+					int index, width;
+					int previousIndex;
+					for( index = this.firstVisibleItem.Index; index < group.Items.Count; index++ )
 					{
-						ButtonBarItem number = group.Items[maxWidth];
-						if( number.Visible )
+						ButtonBarItem item = group.Items[index];
+						if( item.Visible )
 						{
-							f4 = f2.Merge(number.FormatStyle);
+							f4 = f2.Merge(item.FormatStyle);
 							f3 = f4.Merge(hoverItemFormatStyle);
-							fnt1 = GetItemImageSize(number).Width + 9;
-							if( number.Text.Length > 0 )
+							width = GetItemImageSize(item).Width + 9;
+							if( item.Text.Length > 0 )
 							{
 								ft1 = f3.GetFont(this.Font);
-								fnt1 = fnt1 + (int)g.MeasureString(number.Text, ft1, 0, sf1 ).Width + 3;
+								width = width + (int)g.MeasureString(item.Text, ft1, 0, sf1 ).Width + 3;
 							}
-							number.TextBoundsW = fnt1;
-							hei = this.MeasureItemHeight( g, number, f4 );
+							item.TextBoundsW = width;
+							hei = this.MeasureItemHeight( g, item, f4 );
 
-							number.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei );
+							item.Boundaries = new Rectangle( this.clientArea.Left, y, this.clientArea.Width, hei );
 							
-							maxX = maxX + hei;
+							y = y + hei;
 
 							if( f3 != f4 )
 								f3.DisposeResources();
@@ -831,23 +831,23 @@ namespace Janus.Windows.ButtonBar
 					// Items before firstVisibleItem stack upward from firstVisibleItem's top, one measured height each.
 					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.firstVisibleItem.Boundaries.Top;
-						for( wid = this.firstVisibleItem.Index - 1; wid >= 0; wid-- )
+						y = this.firstVisibleItem.Boundaries.Top;
+						for( previousIndex = this.firstVisibleItem.Index - 1; previousIndex >= 0; previousIndex-- )
 						{
-							ButtonBarItem size = group.Items[wid];
-							if( size.Visible )
+							ButtonBarItem item = group.Items[previousIndex];
+							if( item.Visible )
 							{
-								f4 = f2.Merge(size.FormatStyle);
-								maxWidth = GetItemImageSize(size).Width + 9;
-								if( size.Text.Length > 0 )
+								f4 = f2.Merge(item.FormatStyle);
+								width = GetItemImageSize(item).Width + 9;
+								if( item.Text.Length > 0 )
 								{
 									ft1 = f4.GetFont(this.Font);
-									maxWidth = maxWidth + (int)g.MeasureString( size.Text, ft1, 0, sf1 ).Width + 3;
+									width = width + (int)g.MeasureString( item.Text, ft1, 0, sf1 ).Width + 3;
 								}
-								size.TextBoundsW = maxWidth;
-								int hei2 = this.MeasureItemHeight( g, size, f4 );
-								maxX = maxX - hei2;
-								size.Boundaries = new Rectangle( this.clientArea.Left, maxX, this.clientArea.Width, hei2 );
+								item.TextBoundsW = width;
+								int itemHeight = this.MeasureItemHeight( g, item, f4 );
+								y = y - itemHeight;
+								item.Boundaries = new Rectangle( this.clientArea.Left, y, this.clientArea.Width, itemHeight );
 
 								if( f4 != f2 )
 									f4.DisposeResources();
@@ -861,24 +861,24 @@ namespace Janus.Windows.ButtonBar
 				}
 				else if( group.View == ButtonBarView.LargeIcons )
 				{
-					int size2;
+					int imageWidth, imageHeight;
 					if( this.largeImageList != null )
 					{
-						hei = this.largeImageList.ImageSize.Width;
-						size2 = this.largeImageList.ImageSize.Height;
+						imageWidth = this.largeImageList.ImageSize.Width;
+						imageHeight = this.largeImageList.ImageSize.Height;
 					}
 					else
 					{
-						hei = 32;
-						size2 = 32;
+						imageWidth = 32;
+						imageHeight = 32;
 					}
-					int hei2 = ( this.workArea.Width - hei ) / 2;
+					int left = ( this.workArea.Width - imageWidth ) / 2;
 					// The +2 cancels the Inflate(2, 2) below, so firstVisibleItem keeps its earlier
 					// ClientArea.Top. From clientArea.Top, +10 leaves an 8 px top margin.
-					if( maxX == this.clientArea.Top )
-						maxX += 10;
+					if( y == this.clientArea.Top )
+						y += 10;
 					else
-						maxX += 2;
+						y += 2;
 
 					StringFormat sf1 = new StringFormat();
 					sf1.Alignment = StringAlignment.Center;
@@ -888,21 +888,21 @@ namespace Janus.Windows.ButtonBar
 					Rectangle rect1, rect2;
 					Size size1 = Size.Empty;
 
-					int hei1;
-					for( hei1 = this.firstVisibleItem.Index; hei1 < group.Items.Count; hei1++ )
+					int index;
+					for( index = this.firstVisibleItem.Index; index < group.Items.Count; index++ )
 					{
-						tempVisibleItem = group.Items[hei1];
+						tempVisibleItem = group.Items[index];
 						if( tempVisibleItem.Visible )
 						{
 							f4 = f2.Merge(tempVisibleItem.FormatStyle);
 
 							size1 = GetItemImageSize( tempVisibleItem );
-							hei = size1.Width;
-							size2 = size1.Height;
+							imageWidth = size1.Width;
+							imageHeight = size1.Height;
 
-							hei2 = ( this.workArea.Width - hei ) / 2;
+							left = ( this.workArea.Width - imageWidth ) / 2;
 
-							rect1 = new Rectangle( hei2, maxX, hei, size2 );
+							rect1 = new Rectangle( left, y, imageWidth, imageHeight );
 							rect1.Inflate( 2, 2 );
 							tempVisibleItem.Boundaries = rect1;
 
@@ -916,7 +916,7 @@ namespace Janus.Windows.ButtonBar
 							rect2.Inflate( 3, 3 );
 							tempVisibleItem.TextBounds = rect2;
 
-							maxX = tempVisibleItem.TextBounds.Bottom + 10;
+							y = tempVisibleItem.TextBounds.Bottom + 10;
 
 							if( f4 != f2 )
 								f4.DisposeResources();
@@ -926,20 +926,20 @@ namespace Janus.Windows.ButtonBar
 
 					if( this.firstVisibleItem.Index > 0 )
 					{
-						maxX = this.firstVisibleItem.Boundaries.Top;
-						for( int size = this.firstVisibleItem.Index - 1; size >= 0; size-- )
+						y = this.firstVisibleItem.Boundaries.Top;
+						for( int previousIndex = this.firstVisibleItem.Index - 1; previousIndex >= 0; previousIndex-- )
 						{
-							tempVisibleItem = group.Items[size];
+							tempVisibleItem = group.Items[previousIndex];
 							if( tempVisibleItem.Visible )
 							{
 								f4 = f2.Merge( tempVisibleItem.FormatStyle );
 								Size size3 = GetItemImageSize( tempVisibleItem );
-								hei = size3.Width;
-								size2 = size3.Height;
+								imageWidth = size3.Width;
+								imageHeight = size3.Height;
 
-								hei2 = ( this.workArea.Width - hei ) / 2;
+								left = ( this.workArea.Width - imageWidth ) / 2;
 
-								rect1 = new Rectangle( hei2, maxX, hei, size2 );
+								rect1 = new Rectangle( left, y, imageWidth, imageHeight );
 								rect1.Inflate( 2, 2 );
 								tempVisibleItem.Boundaries = rect1;
 
@@ -952,8 +952,8 @@ namespace Janus.Windows.ButtonBar
 								
 								// Backward step is 10 + caption + client height. The caption is
 								// then placed right at the client area's bottom.
-								maxX = maxX - ( 10 + tempVisibleItem.TextBounds.Height  + tempVisibleItem.Boundaries.Height );
-								tempVisibleItem.BoundsY = maxX;
+								y = y - ( 10 + tempVisibleItem.TextBounds.Height  + tempVisibleItem.Boundaries.Height );
+								tempVisibleItem.BoundsY = y;
 								tempVisibleItem.TextBoundsY = tempVisibleItem.Boundaries.Bottom;
 
 								if( f4 != f2 )
