@@ -208,7 +208,7 @@ namespace Janus.Windows.ButtonBar
 			base.OnDragOver(e);
 		}
 
-		private void d(int x, int y)
+		private void UpdateDragFeedback(int x, int y)
 		{
 			if (dragAppearance == DragMode.AutomaticNoMove || dragNoMove)
 				return;
@@ -438,7 +438,7 @@ namespace Janus.Windows.ButtonBar
 			base.OnQueryContinueDrag(e);
 			Point point = System.Windows.Forms.Cursor.Position;
 			point = PointToClient(point);
-			d(point.X, point.Y);
+			UpdateDragFeedback(point.X, point.Y);
 			if (dragPending)
 			{
 				e.Action = DragAction.Cancel;
@@ -669,7 +669,7 @@ namespace Janus.Windows.ButtonBar
 			Update();
 			// Any rename in progress is committed before a new one starts.
 			if (Controls.Contains(editTextBox))
-				u();
+				CommitRename();
 			if (item == null)
 				return;
 			editTextBox.Tag = item;
@@ -692,7 +692,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			Update();
 			if (Controls.Contains(editTextBox))
-				u();
+				CommitRename();
 			if (group == null)
 				return;
 			editTextBox.Tag = group;
@@ -708,7 +708,7 @@ namespace Janus.Windows.ButtonBar
 
 		protected override void OnLeave(EventArgs e)
 		{
-			u();
+			CommitRename();
 			base.OnLeave(e);
 		}
 
@@ -716,7 +716,7 @@ namespace Janus.Windows.ButtonBar
 		/// This returns true only when the editor was on the control and has been removed. Enter is
 		/// consumed only in that case.
 		/// </summary>
-		private Boolean u()
+		private Boolean CommitRename()
 		{
 			if (editTextBox.Tag != null)
 			{
@@ -762,14 +762,14 @@ namespace Janus.Windows.ButtonBar
 		/// </summary>
 		private void txtItem_Leave(object sender, EventArgs e)
 		{
-			u();
+			CommitRename();
 		}
 
 		protected override Boolean ProcessDialogKey(Keys key)
 		{
 			if (Keys.Enter == key)
 			{
-				if (u())
+				if (CommitRename())
 					return true;
 			}
 			else if (Keys.Escape == key)
@@ -840,7 +840,7 @@ namespace Janus.Windows.ButtonBar
 		{
 			base.OnMouseDown(e);
 			PaintHelper.SetFocus(this);
-			u();
+			CommitRename();
 			mouseDownPoint = System.Windows.Forms.Cursor.Position;
 			if (e.Button == MouseButtons.Left)
 			{
