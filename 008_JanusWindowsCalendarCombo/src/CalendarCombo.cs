@@ -2002,7 +2002,7 @@ namespace Janus.Windows.CalendarCombo
 		/// element, or on nothing while no element is current, selects the last editable element.
 		/// Otherwise the current element is kept.
 		/// </summary>
-		private DateElement GetElementAt(int a,int b)
+		private DateElement GetElementAt(int x,int y)
 		{
 			bool markNext=false;
 			foreach(DateElement cfrom in elements)
@@ -2011,7 +2011,7 @@ namespace Janus.Windows.CalendarCombo
 				{
 					return cfrom;
 				}
-				if(cfrom.Bounds.Contains(a,b))
+				if(cfrom.Bounds.Contains(x,y))
 				{
 					if(cfrom.IsEditable())
 					{
@@ -2025,8 +2025,8 @@ namespace Janus.Windows.CalendarCombo
 				// Check if is On Right after element
 				if(elements!=null)
 				{
-					DateElement jclast=elements[elements.Length-1];
-					if(a>jclast.Bounds.Right)
+					DateElement lastElement=elements[elements.Length-1];
+					if(x>lastElement.Bounds.Right)
 					{
 						return GetLastElement();
 					}
@@ -2088,16 +2088,16 @@ namespace Janus.Windows.CalendarCombo
 				bool mark=false;
 				for(int i=elements.Length-1; i>=0;i--)
 				{
-					DateElement jClosed = elements[i];
-					if(jClosed.IsEditable())
+					DateElement element = elements[i];
+					if(element.IsEditable())
 					{
 						if(mark)
 						{
-							SetCurrentElement(jClosed);
+							SetCurrentElement(element);
 							return;
 						}
 					}
-					if(jClosed==currentElement)
+					if(element==currentElement)
 					{
 						mark=true;
 					}
