@@ -2,9 +2,9 @@ using System;
 using System.Collections;
 namespace Janus.Windows.Schedule
 {
-	internal class JNSR : IComparer
+	internal class AppointmentDateComparer : IComparer
 	{
-		internal JNSR() {}
+		internal AppointmentDateComparer() {}
 
 		
 		#region IComparer Members

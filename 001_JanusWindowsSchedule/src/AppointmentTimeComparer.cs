@@ -7,10 +7,10 @@ namespace Janus.Windows.Schedule
 	/// Sort order: start time, then longer first, then text, then series or own Index, then changed
 	/// occurrences before plain ones, ordered by original date.
 	/// </summary>
-	internal class JNST : IComparer
+	internal class AppointmentTimeComparer : IComparer
 	{
 		#region Constrctors
-		internal JNST()
+		internal AppointmentTimeComparer()
 		{
 		}
 		#endregion

@@ -54,7 +54,7 @@ namespace Janus.Windows.Schedule
            }
            else
            {
-           	JNSR comparer = new JNSR();
+           	AppointmentDateComparer comparer = new AppointmentDateComparer();
            	allDayAppointments.Sort(comparer);
            }
 

@@ -731,8 +731,8 @@ namespace Janus.Windows.Schedule
 
 						// Appointments are re-sorted for the target layout before the selected
 						// range is taken from abu.
-						JNSR ds = new JNSR();
-						appointments.items.Sort(ds);
+						AppointmentDateComparer comparer = new AppointmentDateComparer();
+						appointments.items.Sort(comparer);
 						dt = selectionRange.Start;
 						DateTime startdate = dt.Date;
 
@@ -773,8 +773,8 @@ namespace Janus.Windows.Schedule
 						if (currentDate > maxDate.Date)
 							this.currentDate = this.maxDate.Date;
 
-						JNST ds2 = new JNST();
-						appointments.items.Sort(ds2);
+						AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+						appointments.items.Sort(comparer);
 
 						dt = selectionRange.Start;
 						DateTime dt2 = dt.Date;
@@ -918,15 +918,15 @@ namespace Janus.Windows.Schedule
 			// sorted by date.
 			if (view != ScheduleView.DayView)
 			{
-				JNST sc = new JNST();
-				dayAppointments.Sort(sc);
+				AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+				dayAppointments.Sort(comparer);
 			}
 			else
 			{
 				foreach (DayAppointments group in dayEntries)
 				{
-					JNSR sc = new JNSR();
-					group._Apps.Sort(sc);
+					AppointmentDateComparer comparer = new AppointmentDateComparer();
+					group._Apps.Sort(comparer);
 				}
 			}
 		}

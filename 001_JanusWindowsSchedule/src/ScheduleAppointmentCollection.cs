@@ -10,7 +10,7 @@ namespace Janus.Windows.Schedule
 		// Set while Clear takes the appointments out, so an appointment does not remove itself again.
 		internal bool isClearing;
 		internal ArrayList sortedItems;
-		private JNSR sortComparer;
+		private AppointmentDateComparer sortComparer;
 		private TimeSpan defaultDuration;
 		private Schedule schedule;
 	internal bool notifySchedule;
@@ -26,7 +26,7 @@ namespace Janus.Windows.Schedule
 			this.notifySchedule = notifySchedule;
 			this.items = new ArrayList(capacity > 0 ? capacity : 16);
 			this.sortedItems = new ArrayList(capacity > 0 ? capacity : 16);
-			this.sortComparer = new JNSR();
+			this.sortComparer = new AppointmentDateComparer();
 			this.defaultDuration = TimeSpan.FromMinutes(30);
 		}
 
@@ -324,8 +324,8 @@ namespace Janus.Windows.Schedule
 					appointment.dataRowIndex = index;
 				}
 				schedule.FireAppointmentAdded(appointment);
-				JNSR jnsr = new JNSR();
-				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, jnsr, 0), appointment);
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
+				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, comparer, 0), appointment);
 			}
 		}
 		internal void InsertInternal(int i, ScheduleAppointment scheduleappointment)
@@ -352,8 +352,8 @@ namespace Janus.Windows.Schedule
 			{
 				scheduleappointment.dataRowIndex = i;
 			}
-			JNSR jnsr = new JNSR();
-			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+			AppointmentDateComparer comparer = new AppointmentDateComparer();
+			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, comparer, 0), scheduleappointment);
 		}
 		/// <summary>
 		/// Move reorders items only. Stored indexes and sortedItems are not updated.
@@ -453,16 +453,16 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			// flag selects the JNST comparer; otherwise JNSR is used.
+			// flag selects AppointmentTimeComparer; otherwise AppointmentDateComparer is used.
 			if (flag)
 			{
-				JNST jnst = new JNST();
-				arraylist.Sort(jnst);
+				AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+				arraylist.Sort(comparer);
 			}
 			else
 			{
-				JNSR jnsr = new JNSR();
-				arraylist.Sort(jnsr);
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
+				arraylist.Sort(comparer);
 			}
 			return arraylist;
 		}
@@ -505,13 +505,13 @@ namespace Janus.Windows.Schedule
 			}
 			if (flag)
 			{
-				JNST jnst = new JNST();
-				arraylist.Sort(jnst);
+				AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+				arraylist.Sort(comparer);
 			}
 			else
 			{
-				JNSR jnsr = new JNSR();
-				arraylist.Sort(jnsr);
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
+				arraylist.Sort(comparer);
 			}
 			return arraylist;
 		}
@@ -632,13 +632,13 @@ namespace Janus.Windows.Schedule
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
-					JNSR jnsr = new JNSR();
-					arraylist.Sort(jnsr);
+					AppointmentDateComparer comparer = new AppointmentDateComparer();
+					arraylist.Sort(comparer);
 				}
 				else
 				{
-					JNST jnst = new JNST();
-					arraylist.Sort(jnst);
+					AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+					arraylist.Sort(comparer);
 				}
 			}
 			return arraylist;
@@ -683,13 +683,13 @@ namespace Janus.Windows.Schedule
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
-					JNSR jnsr = new JNSR();
-					arraylist.Sort(jnsr);
+					AppointmentDateComparer comparer = new AppointmentDateComparer();
+					arraylist.Sort(comparer);
 				}
 				else
 				{
-					JNST jnst = new JNST();
-					arraylist.Sort(jnst);
+					AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+					arraylist.Sort(comparer);
 				}
 			}
 			return arraylist;
@@ -765,13 +765,13 @@ namespace Janus.Windows.Schedule
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
-					JNSR jnsr = new JNSR();
-					arraylist.Sort(jnsr);
+					AppointmentDateComparer comparer = new AppointmentDateComparer();
+					arraylist.Sort(comparer);
 				}
 				else
 				{
-					JNST jnst = new JNST();
-					arraylist.Sort(jnst);
+					AppointmentTimeComparer comparer = new AppointmentTimeComparer();
+					arraylist.Sort(comparer);
 				}
 			}
 			return arraylist;
@@ -783,8 +783,8 @@ namespace Janus.Windows.Schedule
 			if (sortedItems.Contains(appointmentchangeeventargs.Appointment))
 			{
 				sortedItems.Remove(appointmentchangeeventargs.Appointment);
-				JNSR jnsr = new JNSR();
-				sortedItems.Insert(this.FindInsertIndex(appointmentchangeeventargs.Appointment, 0, sortedItems.Count - 1, jnsr, 0), appointmentchangeeventargs.Appointment);
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
+				sortedItems.Insert(this.FindInsertIndex(appointmentchangeeventargs.Appointment, 0, sortedItems.Count - 1, comparer, 0), appointmentchangeeventargs.Appointment);
 			}
 		}
 		internal ArrayList GetAppointmentsAt(DateTime datetime, object obj)
@@ -819,8 +819,8 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			JNSR jnsr = new JNSR();
-			arraylist.Sort(jnsr);
+			AppointmentDateComparer comparer = new AppointmentDateComparer();
+			arraylist.Sort(comparer);
 			return arraylist;
 		}
 		internal ArrayList GetAppointmentsAt(DateTime datetime)
@@ -875,8 +875,8 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			JNSR jnsr = new JNSR();
-			arraylist.Sort(jnsr);
+			AppointmentDateComparer comparer = new AppointmentDateComparer();
+			arraylist.Sort(comparer);
 			return arraylist;
 		}
 		internal void NotifyEdit(ScheduleAppointment scheduleappointment, EditType edittype)
@@ -923,13 +923,13 @@ namespace Janus.Windows.Schedule
 				{
 					scheduleappointment.dataRowIndex = items.Count;
 				}
-				JNSR jnsr = new JNSR();
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
 				items.Add(scheduleappointment);
 				if (notifySchedule)
 				{
 					schedule.FireAppointmentAdded(scheduleappointment);
 				}
-				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, comparer, 0), scheduleappointment);
 			}
 		}
 		/// <summary>
@@ -947,8 +947,8 @@ namespace Janus.Windows.Schedule
 				scheduleappointment.dataRowIndex = items.Count;
 			}
 			items.Add(scheduleappointment);
-			JNSR jnsr = new JNSR();
-			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, jnsr, 0), scheduleappointment);
+			AppointmentDateComparer comparer = new AppointmentDateComparer();
+			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, comparer, 0), scheduleappointment);
 		}
 		/// <summary>
 		/// Binary search on sortedItems between positions i and j inclusive. It returns the
@@ -957,7 +957,7 @@ namespace Janus.Windows.Schedule
 		/// it. Example: with starts 9:00, 10:00, 11:00 and a new 10:30, the middle (10:00) compares
 		/// lower, the search narrows to position 2, 11:00 compares higher, and the result is 2.
 		/// </summary>
-		private int FindInsertIndex(ScheduleAppointment scheduleappointment, int i, int j, JNSR jnsr, int k)
+		private int FindInsertIndex(ScheduleAppointment scheduleappointment, int i, int j, AppointmentDateComparer comparer, int k)
 		{
 			if (i > j)
 			{
@@ -967,16 +967,16 @@ namespace Janus.Windows.Schedule
 			// count.
 			k = (j + i) / 2;
 			ScheduleAppointment scheduleappointment2 = (ScheduleAppointment)sortedItems[k];
-			int l = jnsr.Compare(scheduleappointment2, scheduleappointment);
+			int l = comparer.Compare(scheduleappointment2, scheduleappointment);
 			if (l == 0)
 			{
 				return k;
 			}
 			if (l > 0)
 			{
-				return this.FindInsertIndex(scheduleappointment, i, k - 1, jnsr, k);
+				return this.FindInsertIndex(scheduleappointment, i, k - 1, comparer, k);
 			}
-			return this.FindInsertIndex(scheduleappointment, k + 1, j, jnsr, k);
+			return this.FindInsertIndex(scheduleappointment, k + 1, j, comparer, k);
 		}
 		public void Add(DateTime appointmentStart)
 		{
@@ -1047,9 +1047,9 @@ namespace Janus.Windows.Schedule
 				}
 				// items and sortedItems must always hold the same appointments. Every add, insert
 				// and remove changes both of them.
-				JNSR jnsr = new JNSR();
+				AppointmentDateComparer comparer = new AppointmentDateComparer();
 				items.Add(appointment);
-				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, jnsr, 0), appointment);
+				sortedItems.Insert(this.FindInsertIndex(appointment, 0, sortedItems.Count - 1, comparer, 0), appointment);
 				this.InvalidateSchedule();
 				this.NotifyEdit(appointment, EditType.Add);
 				if (notifySchedule)
