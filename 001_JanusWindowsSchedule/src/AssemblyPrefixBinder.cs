@@ -3,9 +3,9 @@ using System.Runtime.Serialization;
 
 namespace Janus.Windows.Schedule
 {
-    internal class JNSAR : SerializationBinder
+    internal class AssemblyPrefixBinder : SerializationBinder
     {
-        public JNSAR()
+        public AssemblyPrefixBinder()
         {
 
         }
