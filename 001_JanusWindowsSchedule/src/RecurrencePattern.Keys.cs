@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule
 		private const string ArgumentTimeException = "The PatternStartDate can not be after the PatternEndDate.";
 
 		/// <summary>The names a pattern's values are written under in a layout.</summary>
-		internal static class JNSW
+		internal static class LayoutKeys
 		{
 			internal const string dailyRecurrenceMode = "DailyRecurrenceMode";
 			internal const string dayOfMonth = "DayOfMonth";

@@ -25,28 +25,28 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
 		{
-			instanceId = (Guid)JanusLayoutReader.GetPropertyValue(info, JNSW.instanceId, typeof(Guid), Guid.Empty);
-			dailyRecurrenceMode = (DailyRecurrenceMode)JanusLayoutReader.GetPropertyValue(info, JNSW.dailyRecurrenceMode, typeof(DailyRecurrenceMode), DailyRecurrenceMode.UseInterval);
-			dayOfMonth = (int)JanusLayoutReader.GetPropertyValue(info, JNSW.dayOfMonth, typeof(int), 1);
-			dayOfWeek = (ScheduleDayOfWeek)JanusLayoutReader.GetPropertyValue(info, JNSW.dayOfWeek, typeof(ScheduleDayOfWeek), ScheduleDayOfWeek.Monday);
-			modifiedDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, JNSW.modifiedDate, typeof(System.DateTime), System.DateTime.MinValue);
-			duration = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, JNSW.duration, typeof(TimeSpan), TimeSpan.Zero);
-			recurrenceEndMode = (RecurrenceEndMode)JanusLayoutReader.GetPropertyValue(info, JNSW.recurrenceEndMode, typeof(RecurrenceEndMode), RecurrenceEndMode.Occurrences);
-			endTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, JNSW.endTime, typeof(TimeSpan), TimeSpan.Zero);
+			instanceId = (Guid)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.instanceId, typeof(Guid), Guid.Empty);
+			dailyRecurrenceMode = (DailyRecurrenceMode)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.dailyRecurrenceMode, typeof(DailyRecurrenceMode), DailyRecurrenceMode.UseInterval);
+			dayOfMonth = (int)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.dayOfMonth, typeof(int), 1);
+			dayOfWeek = (ScheduleDayOfWeek)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.dayOfWeek, typeof(ScheduleDayOfWeek), ScheduleDayOfWeek.Monday);
+			modifiedDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.modifiedDate, typeof(System.DateTime), System.DateTime.MinValue);
+			duration = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.duration, typeof(TimeSpan), TimeSpan.Zero);
+			recurrenceEndMode = (RecurrenceEndMode)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.recurrenceEndMode, typeof(RecurrenceEndMode), RecurrenceEndMode.Occurrences);
+			endTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.endTime, typeof(TimeSpan), TimeSpan.Zero);
 			// The collection is rebuilt before reading, so a layout with no exceptions entry still
 			// leaves an empty, non-null collection owned by this pattern.
-			PropertyValue pv = info[JNSW.exceptions];
+			PropertyValue pv = info[LayoutKeys.exceptions];
 			exceptions = new RecurrenceExceptionCollection(this);
 			if(pv != null)
 				pv.DeserializeObject(exceptions);
-			interval = (int)JanusLayoutReader.GetPropertyValue(info, JNSW.interval, typeof(int), 1);
-			monthOfYear = (int)JanusLayoutReader.GetPropertyValue(info, JNSW.monthOfYear, typeof(int), 1);
-			occurrenceInMonth = (OccurrenceInMonth)JanusLayoutReader.GetPropertyValue(info, JNSW.occurrenceInMonth, typeof(OccurrenceInMonth), OccurrenceInMonth.First);
-			occurrences = (int)JanusLayoutReader.GetPropertyValue(info, JNSW.occurrences, typeof(int), 10);
-			patternEndDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, JNSW.patternEndDate, typeof(System.DateTime), System.DateTime.MaxValue);
-			patternStartDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, JNSW.patternStartDate, typeof(System.DateTime), System.DateTime.MinValue);
-			recurrenceType = (RecurrenceType)JanusLayoutReader.GetPropertyValue(info, JNSW.recurrenceType, typeof(RecurrenceType), RecurrenceType.Daily);
-			startTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, JNSW.startTime, typeof(TimeSpan), TimeSpan.Zero);
+			interval = (int)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.interval, typeof(int), 1);
+			monthOfYear = (int)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.monthOfYear, typeof(int), 1);
+			occurrenceInMonth = (OccurrenceInMonth)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.occurrenceInMonth, typeof(OccurrenceInMonth), OccurrenceInMonth.First);
+			occurrences = (int)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.occurrences, typeof(int), 10);
+			patternEndDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.patternEndDate, typeof(System.DateTime), System.DateTime.MaxValue);
+			patternStartDate = (System.DateTime)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.patternStartDate, typeof(System.DateTime), System.DateTime.MinValue);
+			recurrenceType = (RecurrenceType)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.recurrenceType, typeof(RecurrenceType), RecurrenceType.Daily);
+			startTime = (TimeSpan)JanusLayoutReader.GetPropertyValue(info, LayoutKeys.startTime, typeof(TimeSpan), TimeSpan.Zero);
 		}
 		/// <summary>
 		/// Each value is written only when it differs from its field default; changing a default
@@ -55,41 +55,41 @@ namespace Janus.Windows.Schedule
 		void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
 		{
 			if(dailyRecurrenceMode != DailyRecurrenceMode.UseInterval)
-				info.AddValue(JNSW.dailyRecurrenceMode, dailyRecurrenceMode);
+				info.AddValue(LayoutKeys.dailyRecurrenceMode, dailyRecurrenceMode);
 			if(dayOfMonth != 1)
-				info.AddValue(JNSW.dayOfMonth, dayOfMonth);
+				info.AddValue(LayoutKeys.dayOfMonth, dayOfMonth);
 			if(dayOfWeek != ScheduleDayOfWeek.Monday)
-				info.AddValue(JNSW.dayOfWeek, dayOfWeek);
+				info.AddValue(LayoutKeys.dayOfWeek, dayOfWeek);
 			if(modifiedDate != System.DateTime.MinValue)
-				info.AddValue(JNSW.modifiedDate, modifiedDate);
+				info.AddValue(LayoutKeys.modifiedDate, modifiedDate);
 			if(duration != TimeSpan.Zero)
-				info.AddValue(JNSW.duration, duration);
+				info.AddValue(LayoutKeys.duration, duration);
 			if(endTime != TimeSpan.Zero)
-				info.AddValue(JNSW.endTime, endTime);
+				info.AddValue(LayoutKeys.endTime, endTime);
 			if(!instanceId.Equals(Guid.Empty))
-				info.AddValue(JNSW.instanceId, instanceId);
+				info.AddValue(LayoutKeys.instanceId, instanceId);
 			// Exceptions are written only while ExceptionsEnabled is set, so with it cleared a
 			// save and reload drops them.
 			if(ExceptionsEnabled && exceptions.Count > 0)
-				info.AddValue(JNSW.exceptions, exceptions);
+				info.AddValue(LayoutKeys.exceptions, exceptions);
 			if(interval != 1)
-				info.AddValue(JNSW.interval, interval);
+				info.AddValue(LayoutKeys.interval, interval);
 			if(monthOfYear != 1)
-				info.AddValue(JNSW.monthOfYear, monthOfYear);
+				info.AddValue(LayoutKeys.monthOfYear, monthOfYear);
 			if(occurrenceInMonth != OccurrenceInMonth.First)
-				info.AddValue(JNSW.occurrenceInMonth, occurrenceInMonth);
+				info.AddValue(LayoutKeys.occurrenceInMonth, occurrenceInMonth);
 			if(occurrences != 10)
-				info.AddValue(JNSW.occurrences, occurrences);
+				info.AddValue(LayoutKeys.occurrences, occurrences);
 			if(patternEndDate != System.DateTime.MaxValue)
-				info.AddValue(JNSW.patternEndDate, patternEndDate);
+				info.AddValue(LayoutKeys.patternEndDate, patternEndDate);
 			if(patternStartDate != System.DateTime.MinValue)
-				info.AddValue(JNSW.patternStartDate, patternStartDate);
+				info.AddValue(LayoutKeys.patternStartDate, patternStartDate);
 			if(recurrenceEndMode != RecurrenceEndMode.Occurrences)
-				info.AddValue(JNSW.recurrenceEndMode, recurrenceEndMode);
+				info.AddValue(LayoutKeys.recurrenceEndMode, recurrenceEndMode);
 			if(recurrenceType != RecurrenceType.Daily)
-				info.AddValue(JNSW.recurrenceType, recurrenceType);
+				info.AddValue(LayoutKeys.recurrenceType, recurrenceType);
 			if(startTime != TimeSpan.Zero)
-				info.AddValue(JNSW.startTime, startTime);
+				info.AddValue(LayoutKeys.startTime, startTime);
 		}
 
 		bool isBeginEdit = false;
@@ -664,7 +664,7 @@ namespace Janus.Windows.Schedule
 		{
 			// Begin Serialization
 			// Create a PropertyValue to serialize value as a xml string.
-			PropertyValue pp = new PropertyValue(JNSW.recurrencePattern, this);
+			PropertyValue pp = new PropertyValue(LayoutKeys.recurrencePattern, this);
 
             JanusLayoutWriter info = new JanusLayoutWriter(pp, true);
 
