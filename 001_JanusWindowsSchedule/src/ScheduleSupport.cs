@@ -145,10 +145,10 @@ namespace Janus.Windows.Schedule.Design
 	}
 
 	/// The designer's "sort" tab: the Schedule has no sort settings of its own, so the tab only says so.
-	internal class JNSH : UserControl, IDesignerTab
+	internal class SortingTab : UserControl, IDesignerTab
 	{
 		private Schedule schedule;
-		public JNSH()
+		public SortingTab()
 		{
 			Label l = new Label();
 			l.Text = "Appointments are shown in start-time order.";
@@ -162,7 +162,7 @@ namespace Janus.Windows.Schedule.Design
 	}
 
 	/// The designer's wizard verb: opens the property editor on the Schedule.
-	internal class JNSA
+	internal class ScheduleWizard
 	{
 		internal void Execute(Schedule schedule)
 		{

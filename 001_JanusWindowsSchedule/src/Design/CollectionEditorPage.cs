@@ -12,10 +12,10 @@ using System.Reflection;
 
 namespace Janus.Windows.Schedule.Design
 {
-	#region JNSC
+	#region CollectionEditorPage
 
 	[ToolboxItem(false)]
-    internal class JNSC : System.Windows.Forms.UserControl, IDesignerEditorPage
+    internal class CollectionEditorPage : System.Windows.Forms.UserControl, IDesignerEditorPage
 	{
 		private System.ComponentModel.IContainer components;
 		private System.Collections.ICollection Collection;
@@ -36,7 +36,7 @@ namespace Janus.Windows.Schedule.Design
 		private System.Drawing.Image itemImage;
 		private ToolbarOptions supportedOptions = ToolbarOptions.All;
 
-		internal JNSC()
+		internal CollectionEditorPage()
 		{
 			InitializeComponent();
 			// Turns off the command panel that InitializeComponent turned on, so it stays hidden.
@@ -649,7 +649,7 @@ namespace Janus.Windows.Schedule.Design
 		private void InitializeComponent()
 		{
 			components = new System.ComponentModel.Container();
-			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(JNSC));
+			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(CollectionEditorPage));
 			this.toolBar1 = new System.Windows.Forms.ToolBar();
 			this.btnNew = new System.Windows.Forms.ToolBarButton();
 			this.btnDelete = new System.Windows.Forms.ToolBarButton();

@@ -13,7 +13,7 @@ namespace Janus.Windows.Schedule.Design
 	/// only while that object is a Schedule.
 	/// </summary>
 	[ToolboxItem( false )]
-	internal class JNSI : UserControl, IDesignerEditorPage
+	internal class ObjectEditorPage : UserControl, IDesignerEditorPage
 	{
 		private System.ComponentModel.IContainer components;
 		private System.Windows.Forms.ToolBar toolbar;
@@ -22,7 +22,7 @@ namespace Janus.Windows.Schedule.Design
 		private object _context;
 		private ToolbarOptions _toolbarOptions = ToolbarOptions.None;
 
-		internal JNSI()
+		internal ObjectEditorPage()
 		{
 			InitializeComponent();
 
@@ -47,7 +47,7 @@ namespace Janus.Windows.Schedule.Design
 		private void InitializeComponent()
 		{
 			this.components = new System.ComponentModel.Container();
-			System.Resources.ResourceManager resources = new System.Resources.ResourceManager( typeof( JNSI ) );
+			System.Resources.ResourceManager resources = new System.Resources.ResourceManager( typeof( ObjectEditorPage ) );
 			this.toolbar = new System.Windows.Forms.ToolBar();
 			this.images = new System.Windows.Forms.ImageList( this.components );
 			this.grid = new System.Windows.Forms.PropertyGrid();

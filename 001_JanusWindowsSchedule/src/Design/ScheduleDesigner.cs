@@ -58,14 +58,14 @@ namespace Janus.Windows.Schedule.Design
 		{
 			// The cast throws if Control is not a Schedule; Refresh checks the type but this verb
 			// does not.
-			new JNSA().Execute( (Schedule)Control );
+			new ScheduleWizard().Execute( (Schedule)Control );
 		}
 
 		private void GeneralProperties_Click( object sender, EventArgs e )
 		{
 			try
 			{
-				JNSJ frm = new JNSJ();
+				ScheduleEditorDialog frm = new ScheduleEditorDialog();
 				frm.Worker( (Schedule)Control );
 
 				// DialogResult is read after ShowDialog in Worker has returned.

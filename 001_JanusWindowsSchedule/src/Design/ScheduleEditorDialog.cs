@@ -9,7 +9,7 @@ using Janus.Windows.Schedule;
 namespace Janus.Windows.Schedule.Design
 {
 	[ToolboxItem( false )]
-	internal class JNSJ : Form
+	internal class ScheduleEditorDialog : Form
 	{
 		private System.ComponentModel.IContainer components;
 		private System.Windows.Forms.Panel panel1;
@@ -23,7 +23,7 @@ namespace Janus.Windows.Schedule.Design
 		private System.Windows.Forms.TabPage predefSortOperations;
 		private IDesignerTab _currentControl;
 
-		internal JNSJ()
+		internal ScheduleEditorDialog()
 		{
 			InitializeComponent();
 
@@ -47,7 +47,7 @@ namespace Janus.Windows.Schedule.Design
 		private void InitializeComponent()
 		{
 			this.components = new System.ComponentModel.Container();
-			System.Resources.ResourceManager resources = new System.Resources.ResourceManager( typeof( JNSJ ) );
+			System.Resources.ResourceManager resources = new System.Resources.ResourceManager( typeof( ScheduleEditorDialog ) );
 			this.panel1 = new System.Windows.Forms.Panel();
 			this.Cancel = new System.Windows.Forms.Button();
 			this.OK = new System.Windows.Forms.Button();
@@ -193,13 +193,13 @@ namespace Janus.Windows.Schedule.Design
 					{
 						case "oper":
 						{
-							CurrentControl = new JNSF();
+							CurrentControl = new ScheduleEditorTab();
 							break;
 						}
 
 						case "sort":
 						{
-							CurrentControl = new JNSH();
+							CurrentControl = new SortingTab();
 							break;
 						}
 

@@ -11,7 +11,7 @@ namespace Janus.Windows.Schedule.Design
 	/// plus a combo for switching the current layout.
 	/// </summary>
 	[ToolboxItem(false)]
-    internal class JNSF : System.Windows.Forms.UserControl, IDesignerTab
+    internal class ScheduleEditorTab : System.Windows.Forms.UserControl, IDesignerTab
 	{
         // Events.
         static object EVENT_SELECTTAB = new object();
@@ -28,7 +28,7 @@ namespace Janus.Windows.Schedule.Design
         private Schedule schedule;
         private object selectedItem;
         private IDesignerEditorPage currentEditor;
-        internal JNSF()
+        internal ScheduleEditorTab()
 		{
 			InitializeComponent();
 	}
@@ -248,7 +248,7 @@ namespace Janus.Windows.Schedule.Design
         }
         private void InitializeComponent() {
             this.components = new System.ComponentModel.Container();
-            System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(JNSF));
+            System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(ScheduleEditorTab));
             this.iconsList = new System.Windows.Forms.ImageList(this.components);
             this.headerCaption = new System.Windows.Forms.Label();
             this.containerPanel = new System.Windows.Forms.Panel();
@@ -351,9 +351,9 @@ namespace Janus.Windows.Schedule.Design
                 if ((selectedItem == null) || (selectedItem is WorkingHoursSchema))
                     SetCurrentEditor(null);
                 else if (!typeof(ICollection).IsAssignableFrom(selectedItem.GetType()))
-                    SetCurrentEditor(new JNSI());
+                    SetCurrentEditor(new ObjectEditorPage());
                 else
-                    SetCurrentEditor(new JNSC());
+                    SetCurrentEditor(new CollectionEditorPage());
                 // Shows the editor again so it receives the new selection even when the editor
                 // instance did not change.
                 ShowEditor();
