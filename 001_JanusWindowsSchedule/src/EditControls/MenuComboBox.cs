@@ -9,7 +9,7 @@ namespace Janus.Windows.Schedule.EditControls
 	/// Drop-down selector drawn with a ScrollBarStyle. A left click opens a popup menu of Items,
 	/// and picking an entry sets SelectedIndex.
 	/// </summary>
-	internal class JNSM : Control, IEditControlStyleOwner
+	internal class MenuComboBox : Control, IEditControlStyleOwner
 	{
 		System.Drawing.Pen IEditControlStyleOwner.FlatBorderPen
 		{
@@ -24,7 +24,7 @@ namespace Janus.Windows.Schedule.EditControls
 			Invalidate();						
 		}
 		
-		internal JNSM() : base()
+		internal MenuComboBox() : base()
 		{
 			// UserPaint with double buffering lets OnPaint draw the whole box and button without
 			// flicker. ResizeRedraw repaints on every size change.
