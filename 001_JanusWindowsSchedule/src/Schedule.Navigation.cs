@@ -182,7 +182,7 @@ namespace Janus.Windows.Schedule
                         }
                     }
                 }
-                bool flag = true;
+                bool noBarHit = true;
                 // The active bar is cleared before hit testing, so at most one bar becomes active.
                 // The first bar that contains the point wins.
                 if (this.GetActiveBar() != null)
@@ -196,7 +196,7 @@ namespace Janus.Windows.Schedule
                         this.SetSelectedAppointment(current.Appointment);
                         this.SetSelectedDate(current.date.Date);
                         current.OnMouseDown(e);
-                        flag = false;
+                        noBarHit = false;
                         this.captureCursor = false;
                         break;
                     }
@@ -213,7 +213,7 @@ namespace Janus.Windows.Schedule
                                 this.SetSelectedAppointment(current2.Appointment);
                                 this.SetSelectedDate(current2.date.Date);
                                 current2.OnMouseDown(e);
-                                flag = false;
+                                noBarHit = false;
                                 break;
                             }
                         }
@@ -221,7 +221,7 @@ namespace Janus.Windows.Schedule
                 }
                 // When no bar was hit, the appointment and date selection is cleared, and any open
                 // text editor is closed and dropped.
-                if (flag)
+                if (noBarHit)
                 {
                     this.SetSelectedAppointment((ScheduleAppointment)null);
                     this.SetSelectedDate(DateTime.MinValue);
@@ -492,7 +492,7 @@ namespace Janus.Windows.Schedule
 
         /// <summary>
         /// Returns the start of the week that holds dateTime, keeping its time of day. In day view
-        /// it only clamps to minDate. num2 is how many days to step back. Example: day index 5 and
+        /// it only clamps to minDate. daysBack is how many days to step back. Example: day index 5 and
         /// start index 2 gives 3 days back; day index 1 and start index 2 gives 7 - (2 - 1) = 6
         /// days back; equal indexes give 0.
         /// </summary>
@@ -500,8 +500,8 @@ namespace Janus.Windows.Schedule
         {
             if (this.view != ScheduleView.DayView)
             {
-                int num = 0;
-                // Day numbers here run from 1 (Sunday) to 7 (Saturday), as num = 2 for Monday below.
+                int firstDay = 0;
+                // Day numbers here run from 1 (Sunday) to 7 (Saturday), as firstDay = 2 for Monday below.
                 int day_of_week = (int)dateTime.DayOfWeek + 1;
                 // For a Sunday-based week in week view, or with a compressed weekend, this also
                 // sets actualFirstDayOfWeek to Monday as a side effect, and the start index
@@ -509,26 +509,26 @@ namespace Janus.Windows.Schedule
                 if ((this.compressWeekEnds || this.view == ScheduleView.WeekView) && this.view != ScheduleView.DayView && this.firstDayOfWeek == ScheduleDayOfWeek.Sunday)
                 {
                     this.actualFirstDayOfWeek = ScheduleDayOfWeek.Monday;
-                    num = 2;
+                    firstDay = 2;
                 }
                 else
                 {
-                    num = this.GetDay(this.firstDayOfWeek) + 1;
+                    firstDay = this.GetDay(this.firstDayOfWeek) + 1;
                 }
-                int num2 = 7;
-                if (day_of_week > num)
+                int daysBack = 7;
+                if (day_of_week > firstDay)
                 {
-                    num2 = day_of_week - num;
+                    daysBack = day_of_week - firstDay;
                 }
-                else if (day_of_week == num)
+                else if (day_of_week == firstDay)
                 {
-                    num2 = 0;
+                    daysBack = 0;
                 }
                 else
                 {
-                    num2 = 7 - (num - day_of_week);
+                    daysBack = 7 - (firstDay - day_of_week);
                 }
-                DateTime result = dateTime.Subtract(new TimeSpan(num2, 0, 0, 0));
+                DateTime result = dateTime.Subtract(new TimeSpan(daysBack, 0, 0, 0));
                 return result;
             }
             if (dateTime.Date < this.minDate.Date)
@@ -550,20 +550,20 @@ namespace Janus.Windows.Schedule
                 this.SetPendingDate(this.currentDate);
                 return;
             }
-            int num = 7;
+            int dayCount = 7;
             DateRange dateRange = this.DateRange;
             this.dates._clear();
             if (this.view == ScheduleView.MonthView)
             {
                 // Month view shows weeks * 7 days, for example 5 weeks gives 35 days. Other views
                 // show 7.
-                num = this.weeks * 7;
+                dayCount = this.weeks * 7;
             }
             this.currentDate = this.GetFirstDayOfWeek(this.currentDate);
             DateTime dateTime = this.currentDate;
             // If the last shown day would pass the week holding maxDate, the date steps back a
             // week through the Date setter instead of filling the list here.
-            if (this.currentDate.AddDays((num - 1)) > this.GetLastDayOfWeek(this.maxDate))
+            if (this.currentDate.AddDays((dayCount - 1)) > this.GetLastDayOfWeek(this.maxDate))
             {
                 this.Date = this.currentDate.AddDays(-7);
             }
@@ -576,7 +576,7 @@ namespace Janus.Windows.Schedule
                     this.Date = this.GetFirstDayOfWeek(this.minDate);
                     return;
                 }
-                for (int i = 0; i < num; i++)
+                for (int i = 0; i < dayCount; i++)
                 {
                     this.Dates.Add(dateTime);
                     dateTime = dateTime.AddDays(1.0);
@@ -606,12 +606,12 @@ namespace Janus.Windows.Schedule
             }
             int index = (high + low) / 2;
             DayColumn appointmentCalendarItem = this.dateItems[index];
-            int num = appointmentCalendarItem.GetDate().CompareTo(dateTime);
-            if (num == 0)
+            int comparison = appointmentCalendarItem.GetDate().CompareTo(dateTime);
+            if (comparison == 0)
             {
                 return appointmentCalendarItem;
             }
-            if (num > 0)
+            if (comparison > 0)
             {
                 return this.FindDateItem(dateTime, low, index - 1);
             }
@@ -700,7 +700,7 @@ namespace Janus.Windows.Schedule
         private void SetDayCaptionNames(Graphics graphics)
         {
             DateTimeFormatInfo currentInfo = DateTimeFormatInfo.CurrentInfo;
-            bool flag = true;
+            bool fullNamesFit = true;
             foreach (DayHeader current in this.dayCaptions)
             {
                 string text;
@@ -716,12 +716,12 @@ namespace Janus.Windows.Schedule
                 int width = (int)sizeF.Width;
                 if (width >= current.Bounds.Width)
                 {
-                    flag = false;
+                    fullNamesFit = false;
                     break;
                 }
                 current.SetText(text);
             }
-            if (!flag)
+            if (!fullNamesFit)
             {
                 foreach (DayHeader current2 in this.dayCaptions)
                 {
@@ -745,7 +745,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private void CreateDateCaptions(Graphics graphics)
         {
-            bool flag = true;
+            bool longDatesFit = true;
             ScheduleFormatStyle scheduleFormatStyle = new ScheduleFormatStyle(this.headersFormatStyle);
             foreach (DayColumn appointmentCalendarItem in this.layoutItems)
             {
@@ -764,7 +764,7 @@ namespace Janus.Windows.Schedule
                 int width = (int)sizeF.Width;
                 if (width >= dayCaptionHeader.Bounds.Width)
                 {
-                    flag = false;
+                    longDatesFit = false;
                 }
                 this.dayCaptions.Add(dayCaptionHeader);
             }
@@ -780,7 +780,7 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                if (!flag)
+                if (!longDatesFit)
                 {
                     foreach (DayHeader current3 in this.dayCaptions)
                     {
@@ -848,46 +848,46 @@ namespace Janus.Windows.Schedule
             }
             this.UpdateDates();
             this.PrepareLayout();
-            int num = this.captionHeight;
+            int captionHeight = this.captionHeight;
             this.ConfigureScrollBar(0, 104, 1, this.scrollPageSize);
             base.SetLayoutValid(true);
-            int num2 = 0;
-            int num3 = base.ClientRectangle.Top;
+            int rowHeight = 0;
+            int top = base.ClientRectangle.Top;
             if (!this.IsGroupedByOwner() || !this.showOwnerCaptions) {
-                num2 = base.ClientRectangle.Height / 3;
+                rowHeight = base.ClientRectangle.Height / 3;
             }
             else {
                 // With owner captions shown, the caption height is taken off before dividing into
                 // rows, and the first row starts below the caption.
-                num2 = (base.ClientRectangle.Height - num) / 3;
-                num3 += num;
+                rowHeight = (base.ClientRectangle.Height - captionHeight) / 3;
+                top += captionHeight;
             }
-            int num4 = num3;
-            int num5 = base.ClientRectangle.Width / 2;
-            int num6 = base.ClientRectangle.Width % 2;
-            int num7 = base.ClientRectangle.Height % 3;
-            num6++;
-            num7++;
+            int firstRowTop = top;
+            int columnWidth = base.ClientRectangle.Width / 2;
+            int widthRemainder = base.ClientRectangle.Width % 2;
+            int heightRemainder = base.ClientRectangle.Height % 3;
+            widthRemainder++;
+            heightRemainder++;
             this.layoutItems._Clear();
             Rectangle bounds = Rectangle.Empty;
-            int num8 = num2 / 2;
-            int num9 = num2 % 2;
+            int halfRowHeight = rowHeight / 2;
+            int halfRowRemainder = rowHeight % 2;
             DayColumn appointmentCalendarItem;
-            int num10 = 1;
+            int finishedColumns = 1;
 
-            int num12 = base.ClientRectangle.Left;
+            int left = base.ClientRectangle.Left;
             this.dayCaptions = new DayHeaderCollection();
             this.layoutBounds = base.ClientRectangle;
             foreach (DateTime current in this.dates) {
-                // num10 counts finished columns. Once one column is done, the next column's width
-                // grows by num6, the width remainder plus one, and the counter resets.
-                if (num10 == 2) {
-                    num5 += num6;
-                    num10 = 0;
+                // finishedColumns counts finished columns. Once one column is done, the next column's width
+                // grows by widthRemainder, the width remainder plus one, and the counter resets.
+                if (finishedColumns == 2) {
+                    columnWidth += widthRemainder;
+                    finishedColumns = 0;
                 }
-                int num13 = num2;
+                int cellHeight = rowHeight;
                 if (current.DayOfWeek == DayOfWeek.Saturday) {
-                    bounds = new Rectangle(num12, num3, num5, num8);
+                    bounds = new Rectangle(left, top, columnWidth, halfRowHeight);
                     appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                     if (appointmentCalendarItem == null) {
                         appointmentCalendarItem = new DayColumn(current, bounds);
@@ -895,11 +895,11 @@ namespace Janus.Windows.Schedule
                     else {
                         appointmentCalendarItem.Bounds = bounds;
                     }
-                    num13 = num8;
+                    cellHeight = halfRowHeight;
                 }
                 else {
                     if (current.DayOfWeek == DayOfWeek.Sunday) {
-                        bounds = new Rectangle(num12, num3, num5, num8 + num9);
+                        bounds = new Rectangle(left, top, columnWidth, halfRowHeight + halfRowRemainder);
                         appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                         if (appointmentCalendarItem == null) {
                             appointmentCalendarItem = new DayColumn(current, bounds);
@@ -907,10 +907,10 @@ namespace Janus.Windows.Schedule
                         else {
                             appointmentCalendarItem.Bounds = bounds;
                         }
-                        num13 = num8 + num9;
+                        cellHeight = halfRowHeight + halfRowRemainder;
                     }
                     else {
-                        bounds = new Rectangle(num12, num3, num5, num2);
+                        bounds = new Rectangle(left, top, columnWidth, rowHeight);
                         appointmentCalendarItem = this.FindDateItem(current, 0, this.dateItems.Count - 1);
                         if (appointmentCalendarItem == null) {
                             appointmentCalendarItem = new DayColumn(current, bounds);
@@ -921,18 +921,18 @@ namespace Janus.Windows.Schedule
                     }
                 }
                 // When the next cell would pass the client bottom, this cell takes the extra
-                // height num7 and layout returns to the top of the next column. Saturday is
+                // height heightRemainder and layout returns to the top of the next column. Saturday is
                 // excluded so that Sunday still stacks under it in the same column.
-                if (bounds.Bottom + num13 > this.GetClientBottom()) {
-                    { Rectangle cb = appointmentCalendarItem.Bounds; cb.Height += num7; appointmentCalendarItem.Bounds = cb; }
+                if (bounds.Bottom + cellHeight > this.GetClientBottom()) {
+                    { Rectangle cb = appointmentCalendarItem.Bounds; cb.Height += heightRemainder; appointmentCalendarItem.Bounds = cb; }
                     if (current.DayOfWeek != DayOfWeek.Saturday) {
-                        num12 += num5;
-                        num3 = num4;
-                        num10++;
+                        left += columnWidth;
+                        top = firstRowTop;
+                        finishedColumns++;
                     }
                 }
                 else {
-                    num3 += num13;
+                    top += cellHeight;
                 }
                 // Dates outside minDate..maxDate are still laid out, but they are flagged out of
                 // range. Clicks on them are then ignored in OnMouseDown.
@@ -1023,61 +1023,61 @@ namespace Janus.Windows.Schedule
         private void AddAppointmentFromSource(int index) {
             ScheduleAppointment scheduleAppointment = null;
             if (this.startTimeProperty != null) {
-                object obj;
-                object obj2;
-                object obj3;
-                object obj4;
-                object obj5 = null;
-                DateTime value = DateTime.MinValue;
-                DateTime minValue = DateTime.MinValue;
+                object startValue;
+                object endValue;
+                object textValue;
+                object descriptionValue;
+                object ownerValue = null;
+                DateTime startTime = DateTime.MinValue;
+                DateTime endTime = DateTime.MinValue;
                 string text = "";
-                obj = this.startTimeProperty.GetValue(this.currencyManager.List[index]);
-                string text2 = "";
-                if (obj != null && obj != DBNull.Value) {
-                    value = (DateTime)obj;
+                startValue = this.startTimeProperty.GetValue(this.currencyManager.List[index]);
+                string description = "";
+                if (startValue != null && startValue != DBNull.Value) {
+                    startTime = (DateTime)startValue;
                 }
                 if (this.endTimeProperty != null) {
-                    obj2 = this.endTimeProperty.GetValue(this.currencyManager.List[index]);
-                    if (obj2 != null && obj2 != DBNull.Value) {
-                        minValue = (DateTime)obj2;
+                    endValue = this.endTimeProperty.GetValue(this.currencyManager.List[index]);
+                    if (endValue != null && endValue != DBNull.Value) {
+                        endTime = (DateTime)endValue;
                     }
                 }
                 if (this.textProperty != null) {
-                    obj3 = this.textProperty.GetValue(this.currencyManager.List[index]);
-                    if (obj3 != null && obj3 != DBNull.Value) {
-                        text = (string)obj3;
+                    textValue = this.textProperty.GetValue(this.currencyManager.List[index]);
+                    if (textValue != null && textValue != DBNull.Value) {
+                        text = (string)textValue;
                     }
                 }
                 if (this.descriptionProperty != null) {
-                    obj4 = this.descriptionProperty.GetValue(this.currencyManager.List[index]);
-                    if (obj4 != null && obj4 != DBNull.Value) {
-                        text2 = (string)obj4;
+                    descriptionValue = this.descriptionProperty.GetValue(this.currencyManager.List[index]);
+                    if (descriptionValue != null && descriptionValue != DBNull.Value) {
+                        description = (string)descriptionValue;
                     }
                 }
                 if (this.ownerProperty != null) {
-                    obj5 = this.ownerProperty.GetValue(this.currencyManager.List[index]);
+                    ownerValue = this.ownerProperty.GetValue(this.currencyManager.List[index]);
                 }
-                if (minValue != DateTime.MinValue) {
-                    scheduleAppointment = new ScheduleAppointment(value, minValue, text);
+                if (endTime != DateTime.MinValue) {
+                    scheduleAppointment = new ScheduleAppointment(startTime, endTime, text);
                 }
                 else {
-                    scheduleAppointment = new ScheduleAppointment(value, text);
+                    scheduleAppointment = new ScheduleAppointment(startTime, text);
                 }
                 // Only DBNull is skipped, so a null owner value is still assigned.
-                if (obj5 != DBNull.Value) {
-                    scheduleAppointment.Owner = obj5;
+                if (ownerValue != DBNull.Value) {
+                    scheduleAppointment.Owner = ownerValue;
                 }
-                scheduleAppointment.Description = text2;
+                scheduleAppointment.Description = description;
                 if (this.recurrenceInfoProperty != null) {
-                    object value2 = this.recurrenceInfoProperty.GetValue(this.currencyManager.List[index]);
+                    object recurrenceValue = this.recurrenceInfoProperty.GetValue(this.currencyManager.List[index]);
                     // Only non-empty string values are parsed. Recurrence text that fails to parse
                     // leaves the appointment with no pattern. Settings text that fails to parse is
                     // ignored.
-                    if (value2 != null && value2.GetType() == typeof(string)) {
-                        string text3 = (string)value2;
-                        if (text3.Length > 0) {
+                    if (recurrenceValue != null && recurrenceValue.GetType() == typeof(string)) {
+                        string recurrenceInfo = (string)recurrenceValue;
+                        if (recurrenceInfo.Length > 0) {
                             try {
-                                scheduleAppointment.RecurrencePatternInfo = text3;
+                                scheduleAppointment.RecurrencePatternInfo = recurrenceInfo;
                             }
                             catch {
                                 scheduleAppointment.RecurrencePattern = null;
@@ -1086,12 +1086,12 @@ namespace Janus.Windows.Schedule
                     }
                 }
                 if (this.settingsProperty != null) {
-                    object value3 = this.settingsProperty.GetValue(this.currencyManager.List[index]);
-                    if (value3 != null && value3.GetType() == typeof(string)) {
-                        string text4 = (string)value3;
-                        if (text4.Length > 0) {
+                    object settingsValue = this.settingsProperty.GetValue(this.currencyManager.List[index]);
+                    if (settingsValue != null && settingsValue.GetType() == typeof(string)) {
+                        string settingsInfo = (string)settingsValue;
+                        if (settingsInfo.Length > 0) {
                             try {
-                                scheduleAppointment.SettingsInfo = (string)value3;
+                                scheduleAppointment.SettingsInfo = (string)settingsValue;
                             }
                             catch {
                             }
@@ -1138,19 +1138,19 @@ namespace Janus.Windows.Schedule
             if (!this.suppressDataSourceUpdates && this.currencyManager != null) {
                 this.handleListRemove = false;
                 try {
-                    object obj;
+                    object row;
                     if (appointment.dataRow != null) {
-                        obj = appointment.dataRow;
+                        row = appointment.dataRow;
                     }
                     else {
-                        obj = this.currencyManager.List[appointment.dataRowIndex];
+                        row = this.currencyManager.List[appointment.dataRowIndex];
                     }
-                    if (obj is IEditableObject) {
-                        ((IEditableObject)obj).BeginEdit();
+                    if (row is IEditableObject) {
+                        ((IEditableObject)row).BeginEdit();
                     }
                     this.currencyManager.RemoveAt(appointment.dataRowIndex);
-                    if (obj is IEditableObject) {
-                        ((IEditableObject)obj).EndEdit();
+                    if (row is IEditableObject) {
+                        ((IEditableObject)row).EndEdit();
                     }
                 }
                 catch {
@@ -1243,22 +1243,22 @@ namespace Janus.Windows.Schedule
                 if (appointment.DataRow == null)
                 {
                     this.handleListAdd = false;
-                    object obj = null;
-                    bool flag = false;
+                    object row = null;
+                    bool suppliedByHandler = false;
                     // A GetNewObject handler may supply the row object. Only when none is given is
                     // the currency manager asked for a new row.
                     if (!this.skipGetNewObject)
                     {
                         GetNewObjectEventArgs getNewObjectEventArgs = new GetNewObjectEventArgs();
                         this.OnGetNewObject(getNewObjectEventArgs);
-                        obj = getNewObjectEventArgs.NewObject;
+                        row = getNewObjectEventArgs.NewObject;
                     }
-                    if (obj == null)
+                    if (row == null)
                     {
                         try
                         {
                             this.currencyManager.AddNew();
-                            obj = this.currencyManager.Current;
+                            row = this.currencyManager.Current;
                         }
                         catch (Exception ex)
                         {
@@ -1272,29 +1272,29 @@ namespace Janus.Windows.Schedule
                     }
                     else
                     {
-                        flag = true;
+                        suppliedByHandler = true;
                     }
                     if (this.startTimeProperty != null)
                     {
-                        appointment.dataRow = obj;
+                        appointment.dataRow = row;
                         // An exception created here with no index takes the last row of the list
                         // as its position.
                         if (appointment.dataRowIndex < 0 && appointment.recurrenceState == RecurrenceState.Exception)
                         {
                             appointment.dataRowIndex = this.currencyManager.List.Count - 1;
                         }
-                        this.startTimeProperty.SetValue(obj, appointment.StartTime);
+                        this.startTimeProperty.SetValue(row, appointment.StartTime);
                         if (this.endTimeProperty != null)
                         {
-                            this.endTimeProperty.SetValue(obj, appointment.EndTime);
+                            this.endTimeProperty.SetValue(row, appointment.EndTime);
                         }
                         if (this.textProperty != null && !this.textProperty.IsReadOnly)
                         {
-                            this.textProperty.SetValue(obj, appointment.Text);
+                            this.textProperty.SetValue(row, appointment.Text);
                         }
                         if (this.descriptionProperty != null && !this.descriptionProperty.IsReadOnly)
                         {
-                            this.descriptionProperty.SetValue(obj, appointment.Description);
+                            this.descriptionProperty.SetValue(row, appointment.Description);
                         }
 
                         if (this.ownerProperty != null && !this.ownerProperty.IsReadOnly)
@@ -1304,16 +1304,16 @@ namespace Janus.Windows.Schedule
                             // it already had.
                             if (owner != null)
                             {
-                                this.ownerProperty.SetValue(obj, owner);
+                                this.ownerProperty.SetValue(row, owner);
                             }
                         }
                         if (this.recurrenceInfoProperty != null && !this.recurrenceInfoProperty.IsReadOnly)
                         {
-                            this.recurrenceInfoProperty.SetValue(obj, appointment.RecurrencePatternInfo);
+                            this.recurrenceInfoProperty.SetValue(row, appointment.RecurrencePatternInfo);
                         }
                         if (this.settingsProperty != null && !this.settingsProperty.IsReadOnly)
                         {
-                            this.settingsProperty.SetValue(obj, appointment.SettingsInfo);
+                            this.settingsProperty.SetValue(row, appointment.SettingsInfo);
                         }
                         // Extra field values are copied only for unbound fields that opt into
                         // copying. They are then cleared because the row now holds them.
@@ -1323,7 +1323,7 @@ namespace Janus.Windows.Schedule
                             {
                                 if (!this.IsBoundField(current) && current.IncludeInCopy)
                                 {
-                                    this.SetDataMemberValue(obj, current.DataMember, appointment.GetValue(current));
+                                    this.SetDataMemberValue(row, current.DataMember, appointment.GetValue(current));
                                 }
                             }
                             appointment.RemoveValues();
@@ -1334,12 +1334,12 @@ namespace Janus.Windows.Schedule
                     // An object supplied by GetNewObject is appended with binding suspended and
                     // wrapped in ObjectDirty/ObjectDirtyEnd. Only this path sets handleListAdd
                     // back to true.
-                    if (flag)
+                    if (suppliedByHandler)
                     {
                         IList list = this.currencyManager.List;
                         this.ObjectDirty();
                         this.currencyManager.SuspendBinding();
-                        list.Add(obj);
+                        list.Add(row);
                         this.currencyManager.ResumeBinding();
                         this.ObjectDirtyEnd();
                         this.handleListAdd = true;
@@ -1357,23 +1357,23 @@ namespace Janus.Windows.Schedule
         internal void UpdateRecurrenceInDataSource(ScheduleAppointment appointment) {
             if (this.currencyManager != null) {
                 this.handleListChange = false;
-                object obj;
+                object row;
                 if (appointment.dataRow != null) {
-                    obj = appointment.dataRow;
+                    row = appointment.dataRow;
                 }
                 else {
-                    obj = this.currencyManager.List[appointment.dataRowIndex];
+                    row = this.currencyManager.List[appointment.dataRowIndex];
                 }
                 // BeginEdit/EndEdit and EndCurrentEdit run only when the appointment is not in its
                 // own edit. During an edit, committing is left to that edit.
-                if (!appointment.IsEditing && obj is IEditableObject) {
-                    ((IEditableObject)obj).BeginEdit();
+                if (!appointment.IsEditing && row is IEditableObject) {
+                    ((IEditableObject)row).BeginEdit();
                 }
                 if (this.recurrenceInfoProperty != null && !this.recurrenceInfoProperty.IsReadOnly) {
-                    this.recurrenceInfoProperty.SetValue(obj, appointment.RecurrencePatternInfo);
+                    this.recurrenceInfoProperty.SetValue(row, appointment.RecurrencePatternInfo);
                 }
-                if (!appointment.IsEditing && obj is IEditableObject) {
-                    ((IEditableObject)obj).EndEdit();
+                if (!appointment.IsEditing && row is IEditableObject) {
+                    ((IEditableObject)row).EndEdit();
                 }
                 // The schedule is set for the duration of Matches. An appointment that no longer
                 // passes the filter is removed with removingByFilter set, so the removal is told
@@ -1406,21 +1406,21 @@ namespace Janus.Windows.Schedule
         internal void UpdateSettingsInDataSource(ScheduleAppointment appointment) {
             if (this.currencyManager != null) {
                 this.handleListChange = false;
-                object obj;
+                object row;
                 if (appointment.dataRow != null) {
-                    obj = appointment.dataRow;
+                    row = appointment.dataRow;
                 }
                 else {
-                    obj = this.currencyManager.List[appointment.dataRowIndex];
+                    row = this.currencyManager.List[appointment.dataRowIndex];
                 }
-                if (!appointment.IsEditing && obj is IEditableObject) {
-                    ((IEditableObject)obj).BeginEdit();
+                if (!appointment.IsEditing && row is IEditableObject) {
+                    ((IEditableObject)row).BeginEdit();
                 }
                 if (this.settingsProperty != null && !this.settingsProperty.IsReadOnly) {
-                    this.settingsProperty.SetValue(obj, appointment.SettingsInfo);
+                    this.settingsProperty.SetValue(row, appointment.SettingsInfo);
                 }
-                if (!appointment.IsEditing && obj is IEditableObject) {
-                    ((IEditableObject)obj).EndEdit();
+                if (!appointment.IsEditing && row is IEditableObject) {
+                    ((IEditableObject)row).EndEdit();
                 }
                 // Filter handling matches UpdateRecurrenceInDataSource: a non-matching appointment
                 // is removed with removingByFilter set.
