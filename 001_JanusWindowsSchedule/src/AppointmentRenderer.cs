@@ -764,9 +764,9 @@ namespace Janus.Windows.Schedule
 						{
 							// Keeps the right edge fixed while the left edge moves to 2 px past
 							// the time hint.
-							int num22 = rectangle.Right;
+							int right = rectangle.Right;
 							rectangle.X = this.timeRectangle.Right + 2;
-							rectangle.Width = num22 - rectangle.X;
+							rectangle.Width = right - rectangle.X;
 						}
 						format.Alignment = StringAlignment.Near;
 					}
@@ -811,8 +811,8 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				int num23 = graph.MeasureString(prefix, fStyle1.GetFont(this.TextFont), 0, format).ToSize().Width;
-				if (num23 >= rectangle.Width)
+				int prefixWidth = graph.MeasureString(prefix, fStyle1.GetFont(this.TextFont), 0, format).ToSize().Width;
+				if (prefixWidth >= rectangle.Width)
 				{
 					this.textTruncated = true;
 				}
@@ -873,20 +873,20 @@ namespace Janus.Windows.Schedule
 					this.timeBarRectangle.Y += 5;
 					this.timeBarRectangle.Height -= 10;
 				}
-				int num = (int) this.appointment.GetStartTimeOfDay(this.date).TotalMinutes;
-				int num2 = (int) this.appointment.GetDurationOnDay(this.date).TotalMinutes;
+				int startMinute = (int) this.appointment.GetStartTimeOfDay(this.date).TotalMinutes;
+				int durationMinutes = (int) this.appointment.GetDurationOnDay(this.date).TotalMinutes;
 				graph.FillRectangle(this.GetScheduleBackBrush(), this.timeBarRectangle);
-				int num3 = (int) (this.dayEnd.TotalMinutes - this.dayStart.TotalMinutes);
-				int num4 = (int) (num - this.dayStart.TotalMinutes);
-				float num5 = ((float) this.timeBarRectangle.Height) / ((float) num3);
-				float num6 = (num4 * num5) + this.timeBarRectangle.Top;
-				float num7 = num5 * num2;
+				int dayMinutes = (int) (this.dayEnd.TotalMinutes - this.dayStart.TotalMinutes);
+				int minutesFromDayStart = (int) (startMinute - this.dayStart.TotalMinutes);
+				float pixelsPerMinute = ((float) this.timeBarRectangle.Height) / ((float) dayMinutes);
+				float segmentTop = (minutesFromDayStart * pixelsPerMinute) + this.timeBarRectangle.Top;
+				float segmentHeight = pixelsPerMinute * durationMinutes;
 				// Clamps the segment so that it never runs past the bottom of the bar.
-				if ((num7 + num6) > this.timeBarRectangle.Bottom)
+				if ((segmentHeight + segmentTop) > this.timeBarRectangle.Bottom)
 				{
-					num7 = this.timeBarRectangle.Bottom - num6;
+					segmentHeight = this.timeBarRectangle.Bottom - segmentTop;
 				}
-				empty = new RectangleF((float) this.timeBarRectangle.Left, num6, (float) this.timeBarRectangle.Width, num7);
+				empty = new RectangleF((float) this.timeBarRectangle.Left, segmentTop, (float) this.timeBarRectangle.Width, segmentHeight);
 				if (fillBackground)
 				{
 					Brush brush = this.GetTimeBarBrush(color);
@@ -1111,7 +1111,7 @@ namespace Janus.Windows.Schedule
 				}
 				int iY = top;
 				int iY2 = iY;
-				int num6 = 1;
+				int iconsInColumn = 1;
 				this.iconLeft = left + 3;
 				int iAllIconsInRow = 0;
 				// The day view stacks icons vertically, rowCount = height / (imgHeight + 3) per
@@ -1127,16 +1127,16 @@ namespace Janus.Windows.Schedule
 					{
 						graph.DrawImageUnscaled(img, this.iconLeft, iY2);
 						iAllIconsInRow++;
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1147,16 +1147,16 @@ namespace Janus.Windows.Schedule
 					{
 						graph.DrawImageUnscaled(img, this.iconLeft, iY2);
 						iAllIconsInRow++;
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1169,16 +1169,16 @@ namespace Janus.Windows.Schedule
 							graph.DrawImageUnscaled(this.imageList.Images[iIndex1], this.iconLeft, iY2);
 						}
 						iAllIconsInRow++;
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1191,16 +1191,16 @@ namespace Janus.Windows.Schedule
 							graph.DrawImageUnscaled(this.imageList.Images[iIndex2], this.iconLeft, iY2);
 						}
 						iAllIconsInRow++;
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1213,16 +1213,16 @@ namespace Janus.Windows.Schedule
 							graph.DrawImageUnscaled(this.imageList.Images[iIndex3], this.iconLeft, iY2);
 						}
 						iAllIconsInRow++;
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1235,16 +1235,16 @@ namespace Janus.Windows.Schedule
 						}else{
 							graph.DrawImageUnscaled(this.imageList.Images[iIndex4], this.iconLeft, iY2);
 						}
-						if (rowCount > num6)
+						if (rowCount > iconsInColumn)
 						{
 							iY2 += imgHeight + 3;
-							num6++;
+							iconsInColumn++;
 						}
 						else
 						{
 							iY2 = iY;
 							this.iconLeft += this.iconWidth + 3;
-							num6 = 1;
+							iconsInColumn = 1;
 							iAllIconsInRow = 0;
 						}
 					}
@@ -1385,7 +1385,7 @@ namespace Janus.Windows.Schedule
 				{
 					// A column that was only partly filled still occupies width, so the text
 					// starts one icon width further right.
-					if ((iAllIconsInRow > 0) && (iAllIconsInRow < num6))
+					if ((iAllIconsInRow > 0) && (iAllIconsInRow < iconsInColumn))
 					{
 						this.textLeft = this.iconLeft + this.iconWidth + 3;
 					}
@@ -1755,10 +1755,10 @@ namespace Janus.Windows.Schedule
 				this.clickedInBody = true;
 				// The resize band is 5 px, or 10 px in the Normal state, which matches the larger
 				// inset of the time bar.
-				int num = 5;
+				int resizeBand = 5;
 				if (this.state == AppointmentState.Normal)
 				{
-					num += 5;
+					resizeBand += 5;
 				}
 				// check if pointer inside the appointment rectangle
 				if (left.Contains(mouseArgs.X, mouseArgs.Y))
@@ -1772,13 +1772,13 @@ namespace Janus.Windows.Schedule
 					}
 				}
                 //Prepare resizing of the end
-				else if ((mouseArgs.Y >= (this.Bounds.Bottom - num)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
+				else if ((mouseArgs.Y >= (this.Bounds.Bottom - resizeBand)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
 					this.schedule.a(System.Windows.Forms.Cursors.SizeNS);
 					this.dragType = DragType.ResizeRight;
 				}
                 //Resize from Above(Begin)
-				else if ((mouseArgs.Y <= (this.Bounds.Top + num)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
+				else if ((mouseArgs.Y <= (this.Bounds.Top + resizeBand)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
 					this.schedule.a(System.Windows.Forms.Cursors.SizeNS);
 					this.dragType = DragType.ResizeLeft;
