@@ -188,9 +188,9 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal static bool a(DateTime weekDate, DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
-            DateTime dateTime1 = Utilities.a(weekDate, daysOfWeek).AddDays(7.0);
-            DateTime dateTime2 = date.Date;
-            return dateTime1.Date > dateTime2;
+            DateTime nextWeekStart = Utilities.a(weekDate, daysOfWeek).AddDays(7.0);
+            DateTime day = date.Date;
+            return nextWeekStart.Date > day;
         }
 
         /// <summary>
@@ -200,42 +200,42 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, OccurrenceInMonth occurrence, ScheduleDayOfWeek weekDays)
         {
-            int num = 0;
-            DateTime dateTime1 = new DateTime(date.Year, date.Month, 1);
+            int count = 0;
+            DateTime firstOfMonth = new DateTime(date.Year, date.Month, 1);
             int daysInMonth = DateTime.DaysInMonth(date.Year, date.Month);
-            DateTime dateTime2 = DateTime.MinValue;
+            DateTime lastMatch = DateTime.MinValue;
             ScheduleDayOfWeek scheduleDayOfWeek = ScheduleDayOfWeek.Sunday | ScheduleDayOfWeek.Monday | ScheduleDayOfWeek.Tuesday | ScheduleDayOfWeek.Wednesday | ScheduleDayOfWeek.Thursday | ScheduleDayOfWeek.Friday | ScheduleDayOfWeek.Saturday;
             // When every day is allowed, Last is just the final day of the month, so the loop is
             // skipped.
             if (occurrence == OccurrenceInMonth.Last && daysOfWeek == scheduleDayOfWeek)
-                return dateTime1.AddDays((double)(daysInMonth - 1));
-            DateTime dateTime3 = DateTime.MinValue;
+                return firstOfMonth.AddDays((double)(daysInMonth - 1));
+            DateTime lastCounted = DateTime.MinValue;
             for (int days = 0; days < daysInMonth; ++days)
             {
-                date = dateTime1.AddDays((double)days);
+                date = firstOfMonth.AddDays((double)days);
                 if ((Utilities.a(date.DayOfWeek) & daysOfWeek) != 0)
                 {
                     // A new count starts only on the first match or once the date reaches seven
                     // days past the week start of the last counted day.
-                    if (dateTime3 == DateTime.MinValue || !Utilities.a(dateTime3, date, weekDays))
+                    if (lastCounted == DateTime.MinValue || !Utilities.a(lastCounted, date, weekDays))
                     {
-                        ++num;
-                        dateTime3 = date;
+                        ++count;
+                        lastCounted = date;
                     }
                     // For Last the loop keeps going so that a later match can replace the
                     // candidate; any other occurrence returns on its first hit.
-                    if (num == (int)occurrence)
+                    if (count == (int)occurrence)
                     {
                         if (occurrence != OccurrenceInMonth.Last)
                             return date;
-                        dateTime2 = date;
+                        lastMatch = date;
                     }
-                    else if (num == 4 && occurrence == OccurrenceInMonth.Last)
-                        dateTime2 = date;
+                    else if (count == 4 && occurrence == OccurrenceInMonth.Last)
+                        lastMatch = date;
                 }
             }
-            if (occurrence == OccurrenceInMonth.Last && dateTime2 != DateTime.MinValue)
-                return dateTime2;
+            if (occurrence == OccurrenceInMonth.Last && lastMatch != DateTime.MinValue)
+                return lastMatch;
             // When no match is found, date holds the last day of the month from the loop, not the
             // input date.
             return date;
@@ -248,20 +248,20 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal static OccurrenceInMonth aze(DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
-            int num = 0;
-            DateTime dateTime1 = new DateTime(date.Year, date.Month, 1);
+            int count = 0;
+            DateTime firstOfMonth = new DateTime(date.Year, date.Month, 1);
             int daysInMonth = DateTime.DaysInMonth(date.Year, date.Month);
             for (int days = 0; days <= daysInMonth; ++days)
             {
-                DateTime dateTime2 = dateTime1.AddDays((double)days);
-                if ((Utilities.a(dateTime2.DayOfWeek) & daysOfWeek) != 0)
+                DateTime day = firstOfMonth.AddDays((double)days);
+                if ((Utilities.a(day.DayOfWeek) & daysOfWeek) != 0)
                 {
-                    ++num;
-                    if (dateTime2 == date.Date)
+                    ++count;
+                    if (day == date.Date)
                         break;
                 }
             }
-            return (OccurrenceInMonth)num;
+            return (OccurrenceInMonth)count;
         }
 
         internal static ScheduleDayOfWeek a(DayOfWeek dayOfWeek)
@@ -325,14 +325,14 @@ namespace Janus.Windows.Schedule
                 return;
             for (int index = 0; index < 5; ++index)
             {
-                int num1 = startAlpha + alphaStep * index;
-                int num2 = num1 - alphaFade;
-                if (num1 < 0)
-                    num1 = 0;
-                if (num2 < 0)
-                    num2 = 0;
-                Color color1 = Color.FromArgb(num1, color);
-                Color color2 = Color.FromArgb(num2, color);
+                int alpha = startAlpha + alphaStep * index;
+                int fadedAlpha = alpha - alphaFade;
+                if (alpha < 0)
+                    alpha = 0;
+                if (fadedAlpha < 0)
+                    fadedAlpha = 0;
+                Color color1 = Color.FromArgb(alpha, color);
+                Color color2 = Color.FromArgb(fadedAlpha, color);
                 Rectangle rect = new Rectangle(location, size);
                 LinearGradientBrush linearGradientBrush = new LinearGradientBrush(rect, color1, color2, 0.0f);
                 Pen pen = new Pen((Brush)linearGradientBrush);
@@ -533,7 +533,7 @@ namespace Janus.Windows.Schedule
             // DBNull is treated as null. Null sorts before any value, and two nulls are equal. A
             // value that is not IComparable and differs from the other counts as greater. Any
             // exception, including one from comparer, gives 1.
-            int num = 0;
+            int result = 0;
             try
             {
                 if (comparer == null)
@@ -544,33 +544,33 @@ namespace Janus.Windows.Schedule
                         value2 = (object)null;
                     if (value1 is string && value2 is string)
                     {
-                        num = string.Compare((string)value1, (string)value2, ignoreCase, System.Globalization.CultureInfo.CurrentCulture);
+                        result = string.Compare((string)value1, (string)value2, ignoreCase, System.Globalization.CultureInfo.CurrentCulture);
                     }
                     else if (value1 != null)
                     {
                         if (value2 != null)
                         {
                             if (value1 is IComparable)
-                                num = ((IComparable)value1).CompareTo(value2);
+                                result = ((IComparable)value1).CompareTo(value2);
                             else if (value1 == value2)
-                                num = 0;
+                                result = 0;
                             else
-                                num = 1;
+                                result = 1;
                         }
                         else
-                            num = 1;
+                            result = 1;
                     }
                     else if (value2 != null)
-                        num = -1;
+                        result = -1;
                 }
                 else
-                    num = comparer.Compare(value1, value2);
+                    result = comparer.Compare(value1, value2);
             }
             catch
             {
-                num = 1;
+                result = 1;
             }
-            return num;
+            return result;
         }
 
         /// <summary>
@@ -625,16 +625,16 @@ namespace Janus.Windows.Schedule
                 return color2;
             if (color2 == Color.Empty)
                 return color1;
-            int num1 = (int)Math.Round((double)((float)color1.R * alpha + (float)color2.R * (1f - alpha)), 0);
-            int num2 = (int)Math.Round((double)((float)color1.G * alpha + (float)color2.G * (1f - alpha)), 0);
-            int num3 = (int)Math.Round((double)((float)color1.B * alpha + (float)color2.B * (1f - alpha)), 0);
-            if (num1 > (int)byte.MaxValue)
-                num1 = (int)byte.MaxValue;
-            if (num2 > (int)byte.MaxValue)
-                num2 = (int)byte.MaxValue;
-            if (num3 > (int)byte.MaxValue)
-                num3 = (int)byte.MaxValue;
-            return Color.FromArgb(num1, num2, num3);
+            int red = (int)Math.Round((double)((float)color1.R * alpha + (float)color2.R * (1f - alpha)), 0);
+            int green = (int)Math.Round((double)((float)color1.G * alpha + (float)color2.G * (1f - alpha)), 0);
+            int blue = (int)Math.Round((double)((float)color1.B * alpha + (float)color2.B * (1f - alpha)), 0);
+            if (red > (int)byte.MaxValue)
+                red = (int)byte.MaxValue;
+            if (green > (int)byte.MaxValue)
+                green = (int)byte.MaxValue;
+            if (blue > (int)byte.MaxValue)
+                blue = (int)byte.MaxValue;
+            return Color.FromArgb(red, green, blue);
         }
     }
 }
