@@ -32,7 +32,7 @@ namespace Janus.Windows.Schedule
 					aH();
 					return true;
 				}
-				int num;
+				int pageUpValue;
 				if (keyData == Keys.PageUp)
 				{
 					if (view == ScheduleView.DayView)
@@ -41,19 +41,20 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						num = verticalScroll.Value - verticalScroll.LargeChange;
-						// If num equals acm, acm is moved by one before g runs. verticalScroll.Value then
-						// receives acm, not num.
-						if (num == firstVisibleRow)
+						pageUpValue = verticalScroll.Value - verticalScroll.LargeChange;
+						// If pageUpValue equals firstVisibleRow, firstVisibleRow is moved by one before
+						// SetVerticalScrollValue runs. verticalScroll.Value then receives firstVisibleRow,
+						// not pageUpValue.
+						if (pageUpValue == firstVisibleRow)
 						{
 							firstVisibleRow++;
 						}
-						SetVerticalScrollValue(num);
+						SetVerticalScrollValue(pageUpValue);
 						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
 				}
-				int num2;
+				int pageDownValue;
 				if (keyData == Keys.PageDown)
 				{
 					if (view == ScheduleView.DayView)
@@ -62,51 +63,51 @@ namespace Janus.Windows.Schedule
 					}
 					else
 					{
-						num2 = verticalScroll.Value + verticalScroll.LargeChange;
-						if (num2 == firstVisibleRow)
+						pageDownValue = verticalScroll.Value + verticalScroll.LargeChange;
+						if (pageDownValue == firstVisibleRow)
 						{
 							firstVisibleRow--;
 						}
-						SetVerticalScrollValue(num2);
+						SetVerticalScrollValue(pageDownValue);
 						verticalScroll.Value = firstVisibleRow;
 					}
 					return true;
 				}
-				DateTime dateTime2;
-				DateTime dateTime3;
-				DateTime dateTime4;
-				DateTime dateTime5;
+				DateTime endBaseDay;
+				DateTime endTarget;
+				DateTime homeBaseDay;
+				DateTime homeTarget;
 				DateTime dateTime;
 				if (keyData == Keys.End)
 				{
 					dateTime = selectionRange.Start;
-					dateTime2 = dateTime.Date;
-					dateTime3 = DateTime.MinValue;
+					endBaseDay = dateTime.Date;
+					endTarget = DateTime.MinValue;
 					if (view == ScheduleView.DayView)
 					{
 						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
 						// 30, the slot is 16:30–17:00.
-						dateTime3 = dateTime2.Add(workingHourEnd.Subtract(new TimeSpan(0, minuteInterval, 0)));
-						a(new DateRange(dateTime3, dateTime3.AddMinutes(minuteInterval)));
-						EnsureVisible(dateTime3);
+						endTarget = endBaseDay.Add(workingHourEnd.Subtract(new TimeSpan(0, minuteInterval, 0)));
+						a(new DateRange(endTarget, endTarget.AddMinutes(minuteInterval)));
+						EnsureVisible(endTarget);
 					}
 					else if (view == ScheduleView.WeekView)
 					{
 						dateTime = currentDate;
-						dateTime3 = dateTime.Date.AddDays(6.0);
-						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
+						endTarget = dateTime.Date.AddDays(6.0);
+						a(new DateRange(endTarget, endTarget.AddDays(1.0)));
 					}
 					else
 					{
 						dateTime = selectionRange.Start;
-						dateTime3 = EndDay(dateTime.Date);
-						a(new DateRange(dateTime3, dateTime3.AddDays(1.0)));
+						endTarget = EndDay(dateTime.Date);
+						a(new DateRange(endTarget, endTarget.AddDays(1.0)));
 					}
 					// Anchor and caret move only when a date was found. MinValue means no date.
-					if (dateTime3 > DateTime.MinValue)
+					if (endTarget > DateTime.MinValue)
 					{
-						caretDate = dateTime3;
-						selectionStart = dateTime3;
+						caretDate = endTarget;
+						selectionStart = endTarget;
 						Invalidate();
 					}
 					return true;
@@ -114,37 +115,37 @@ namespace Janus.Windows.Schedule
 				if (keyData == Keys.Home)
 				{
 					dateTime = selectionRange.Start;
-					dateTime4 = dateTime.Date;
-					dateTime5 = DateTime.MinValue;
+					homeBaseDay = dateTime.Date;
+					homeTarget = DateTime.MinValue;
 					if (view == ScheduleView.DayView)
 					{
-						dateTime5 = dateTime4.Add(workingHourStart);
-						a(new DateRange(dateTime5, dateTime5.AddMinutes(minuteInterval)));
-						EnsureVisible(dateTime5);
+						homeTarget = homeBaseDay.Add(workingHourStart);
+						a(new DateRange(homeTarget, homeTarget.AddMinutes(minuteInterval)));
+						EnsureVisible(homeTarget);
 					}
 					else if (view == ScheduleView.WeekView)
 					{
-						dateTime5 = currentDate;
-						dateTime5 = dateTime5.Date;
-						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
+						homeTarget = currentDate;
+						homeTarget = homeTarget.Date;
+						a(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
 					}
 					else
 					{
 						dateTime = selectionRange.Start;
-						dateTime5 = f(dateTime.Date);
-						a(new DateRange(dateTime5, dateTime5.AddDays(1.0)));
+						homeTarget = f(dateTime.Date);
+						a(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
 					}
-					if (dateTime5 > DateTime.MinValue)
+					if (homeTarget > DateTime.MinValue)
 					{
-						caretDate = dateTime5;
-						selectionStart = dateTime5;
+						caretDate = homeTarget;
+						selectionStart = homeTarget;
 						Invalidate();
 					}
 					return true;
 				}
 				if (!dragStarted)
 				{
-					bool flag = false;
+					bool extendSelection = false;
 					TimeSpan timeSpan = TimeSpan.Zero;
 					if (keyData == Keys.Tab || keyData == (Keys.Shift | Keys.Tab))
 					{
@@ -178,12 +179,12 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Left:
 						if (view == ScheduleView.WeekView)
 						{
-							DayColumn jnsaa = c(caretDate.Date);
-							if (jnsaa == null)
+							DayColumn column = c(caretDate.Date);
+							if (column == null)
 							{
 								return true;
 							}
-							dateTime = a(true, jnsaa);
+							dateTime = a(true, column);
 							dateTime = dateTime.Date;
 							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
@@ -202,17 +203,17 @@ namespace Janus.Windows.Schedule
 								}
 							}
 						}
-						flag = true;
+						extendSelection = true;
 						break;
 					case Keys.Shift | Keys.Right:
 						if (view == ScheduleView.WeekView)
 						{
-							DayColumn jnsaa2 = c(caretDate.Date);
-							if (jnsaa2 == null)
+							DayColumn column = c(caretDate.Date);
+							if (column == null)
 							{
 								return true;
 							}
-							dateTime = a(false, jnsaa2);
+							dateTime = a(false, column);
 							dateTime = dateTime.Date;
 							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
@@ -226,7 +227,7 @@ namespace Janus.Windows.Schedule
 								return true;
 							}
 						}
-						flag = true;
+						extendSelection = true;
 						break;
 					case Keys.Shift | Keys.Up:
 						if (view == ScheduleView.DayView)
@@ -252,7 +253,7 @@ namespace Janus.Windows.Schedule
 						{
 							timeSpan = TimeSpan.FromDays(-7.0);
 						}
-						flag = true;
+						extendSelection = true;
 						break;
 					case Keys.Shift | Keys.Down:
 						if (view == ScheduleView.DayView)
@@ -261,8 +262,8 @@ namespace Janus.Windows.Schedule
 							dateTime = selectionRange.End;
 							// Stops at DayEndHour, and also when End falls exactly on midnight,
 							// because the whole hours of TimeOfDay are then 0.
-							int num3 = (int)dateTime.TimeOfDay.TotalHours;
-							if (num3 == 0 || num3 >= DayEndHour)
+							int endHour = (int)dateTime.TimeOfDay.TotalHours;
+							if (endHour == 0 || endHour >= DayEndHour)
 							{
 								return true;
 							}
@@ -271,11 +272,11 @@ namespace Janus.Windows.Schedule
 						{
 							timeSpan = TimeSpan.FromDays(7.0);
 						}
-						flag = true;
+						extendSelection = true;
 						break;
 					}
 					keyboardNavigating = false;
-					if (flag)
+					if (extendSelection)
 					{
 						// a(timeSpan) rejects moves outside aev and aeu. A zero offset, which
 						// comes from a key the switch did not handle, changes nothing but is still
@@ -529,10 +530,10 @@ namespace Janus.Windows.Schedule
 		{
 			// If the text matches ignoring case, the appointment's own casing is used. The caret
 			// is placed at the end.
-			bool flag = string.Compare(item.Appointment.Text, text, ignoreCase: true) == 0;
+			bool matchesIgnoringCase = string.Compare(item.Appointment.Text, text, ignoreCase: true) == 0;
 			if (b(item.Appointment, text))
 			{
-				if (flag)
+				if (matchesIgnoringCase)
 				{
 					text = item.Appointment.Text;
 				}
@@ -1023,12 +1024,12 @@ namespace Janus.Windows.Schedule
 			{
 				return null;
 			}
-			AppointmentRenderer jNSS = null;
+			AppointmentRenderer lastMatch = null;
 			foreach (AppointmentRenderer item in dayItems)
 			{
 				if (item.Appointment.Equals(hotAppointment))
 				{
-					jNSS = item;
+					lastMatch = item;
 					if (item.date.Date == hotDate)
 					{
 						return item;
@@ -1041,7 +1042,7 @@ namespace Janus.Windows.Schedule
 				{
 					if (item2.Appointment.Equals(hotAppointment))
 					{
-						jNSS = item2;
+						lastMatch = item2;
 						if (item2.date.Date == hotDate)
 						{
 							return item2;
@@ -1049,7 +1050,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			return jNSS;
+			return lastMatch;
 		}
 
 		protected override void OnMouseMove(MouseEventArgs e)
@@ -1157,10 +1158,10 @@ namespace Janus.Windows.Schedule
 						{
 							if (headerControl == null || !headerControl.Bounds.Contains(e.X, e.Y))
 							{
-								DateTime dateTime2 = a(point);
-								if (dateTime2 > DateTime.MinValue)
+								DateTime pointTime = a(point);
+								if (pointTime > DateTime.MinValue)
 								{
-									dateTime = dateTime2;
+									dateTime = pointTime;
 								}
 								else
 								{
@@ -1170,12 +1171,12 @@ namespace Janus.Windows.Schedule
 						}
 						else
 						{
-							DayColumn jNSAA = b(point);
-							if (jNSAA == null || !jNSAA.HasHiddenAppointments())
+							DayColumn column = b(point);
+							if (column == null || !column.HasHiddenAppointments())
 							{
 								return;
 							}
-							DateTime date = jNSAA.GetDate().Date;
+							DateTime date = column.GetDate().Date;
 							if (date.Equals(DateTime.MinValue))
 							{
 								return;
@@ -1293,8 +1294,8 @@ namespace Janus.Windows.Schedule
 				bounds.Height -= bounds.Height % rowHeight;
 				bounds.Height += listBorder * 2;
 				((ScrollableBase)ownerDropDown).a(true);
-				int num = bounds.Height / rowHeight;
-				ownerDropDown.SetVScrollValues(0, visibleOwners.Count - 1, num, 0);
+				int visibleRows = bounds.Height / rowHeight;
+				ownerDropDown.SetVScrollValues(0, visibleOwners.Count - 1, visibleRows, 0);
 			}
 			else
 			{
@@ -1339,8 +1340,8 @@ namespace Janus.Windows.Schedule
 				currentAppointment = appointment;
 				currentAppointment.Selected = true;
 				EnsureVisible(appointment);
-				AppointmentRenderer jNSS = a(appointment);
-				if (jNSS == null)
+				AppointmentRenderer renderer = a(appointment);
+				if (renderer == null)
 				{
 					if (view == ScheduleView.DayView)
 					{
@@ -1354,11 +1355,11 @@ namespace Janus.Windows.Schedule
 					{
 						NotifyAppointmentsChanged();
 					}
-					jNSS = a(appointment);
+					renderer = a(appointment);
 				}
-				if (jNSS != null)
+				if (renderer != null)
 				{
-					a(jNSS, currentAppointment.Text);
+					a(renderer, currentAppointment.Text);
 				}
 			}
 		}
