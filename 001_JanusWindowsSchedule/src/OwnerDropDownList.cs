@@ -90,9 +90,9 @@ namespace Janus.Windows.Schedule
       // Rows are laid out from the top of the client area, shifted up by topIndex whole rows, so
       // with itemHeight 20 and topIndex 3 the first visible row is item 3 and y = 25 hits index 3
       // + 1 = 4.
-      int num1 = clientRectangle.Top - this.topIndex * this.itemHeight;
-      int num2 = (y - num1) / this.itemHeight;
-      return (ScheduleAppointmentOwner) this.items[num2];
+      int firstRowTop = clientRectangle.Top - this.topIndex * this.itemHeight;
+      int index = (y - firstRowTop) / this.itemHeight;
+      return (ScheduleAppointmentOwner) this.items[index];
     }
 
     protected override void OnDragOver(DragEventArgs e)
@@ -423,11 +423,11 @@ namespace Janus.Windows.Schedule
               break;
             // Number of whole rows that fit; with Height 100 and itemHeight 20 that is 5, so
             // moving to item 7 from topIndex 2 scrolls to 7 - 5 + 1 = 3.
-            int num = this.Height / this.itemHeight;
+            int visibleRows = this.Height / this.itemHeight;
             this.SelectedOwner = (ScheduleAppointmentOwner) this.items[this.selectedOwner.Index + 1];
-            if (!this.verticalScroll.Visible || this.topIndex + num > this.selectedOwner.Index)
+            if (!this.verticalScroll.Visible || this.topIndex + visibleRows > this.selectedOwner.Index)
               break;
-            this.verticalScroll.Value = this.selectedOwner.Index - num + 1;
+            this.verticalScroll.Value = this.selectedOwner.Index - visibleRows + 1;
             break;
           }
           // With nothing selected, Down selects the first item and Up selects the last.
@@ -472,18 +472,18 @@ namespace Janus.Windows.Schedule
       Brush foreBrush = new SolidBrush(this.ForeColor);
       Brush back = new SolidBrush(this.BackColor);
       Rectangle clientRectangle = this.ClientRectangle;
-      int num1 = clientRectangle.Top - this.topIndex * this.itemHeight;
+      int rowTop = clientRectangle.Top - this.topIndex * this.itemHeight;
       int index;
       for (index = 0; index < this.items.Count; ++index)
       {
-        ScheduleAppointmentOwner local = (ScheduleAppointmentOwner) this.items[index];
-        Rectangle rectangle = new Rectangle(clientRectangle.Left, num1, clientRectangle.Width, this.itemHeight);
+        ScheduleAppointmentOwner owner = (ScheduleAppointmentOwner) this.items[index];
+        Rectangle rectangle = new Rectangle(clientRectangle.Left, rowTop, clientRectangle.Width, this.itemHeight);
         // Only the selected owner is drawn with the highlight brushes taken from the format style.
-        if (this.selectedOwner != null && local == this.selectedOwner)
-          this.DrawItem(e.Graphics, rectangle, local, formatStyle.GetBackgroundBrush(rectangle), formatStyle.GetForeBrush(SystemColors.HighlightText), format);
+        if (this.selectedOwner != null && owner == this.selectedOwner)
+          this.DrawItem(e.Graphics, rectangle, owner, formatStyle.GetBackgroundBrush(rectangle), formatStyle.GetForeBrush(SystemColors.HighlightText), format);
         else
-          this.DrawItem(e.Graphics, rectangle, local, back, foreBrush, format);
-        num1 += this.itemHeight;
+          this.DrawItem(e.Graphics, rectangle, owner, back, foreBrush, format);
+        rowTop += this.itemHeight;
       }
       foreBrush.Dispose();
       foreBrush = null;
@@ -520,9 +520,9 @@ namespace Janus.Windows.Schedule
         rectangle2.Width = img.Width;
         // The image is centred vertically only when it is shorter than the row; a taller image is
         // drawn from the row's top.
-        int num = (rect.Height - img.Height) / 2;
-        if (num > 0)
-          rectangle2.Y = rectangle2.Y + num;
+        int topMargin = (rect.Height - img.Height) / 2;
+        if (topMargin > 0)
+          rectangle2.Y = rectangle2.Y + topMargin;
         g.DrawImageUnscaled(img, rectangle2);
         // Text starts 5 pixels after the image, or 5 pixels from the row's left edge when there is
         // no image.
