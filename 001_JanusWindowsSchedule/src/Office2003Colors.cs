@@ -446,14 +446,14 @@ namespace Janus.Windows.Schedule
                 int width = (int)graphics.MeasureString(text, font, 0, stringFormat).Width + 2;
                 Rectangle rectangle2 = cellBounds;
                 rectangle2.Width = image.Width;
-                int num = cellBounds.Left + (cellBounds.Width - width) / 2 - 6;
-                if (num < cellBounds.Left + 4)
+                int imageLeft = cellBounds.Left + (cellBounds.Width - width) / 2 - 6;
+                if (imageLeft < cellBounds.Left + 4)
                 {
                     rectangle2.X += 4;
                 }
                 else
                 {
-                    rectangle2.X = num;
+                    rectangle2.X = imageLeft;
                 }
                 rectangle2.Y += (cellBounds.Height - image.Height) / 2;
                 graphics.DrawImageUnscaled(image, rectangle2);

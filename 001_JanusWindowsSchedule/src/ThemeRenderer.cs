@@ -56,15 +56,15 @@ namespace Janus.Windows.Schedule
         }
 
         /// <summary>
-        /// With flag set, this applies the stricter palette check; otherwise any active theme is
+        /// With strictCheck set, this applies the stricter palette check; otherwise any active theme is
         /// enough.
         /// </summary>
-        public static bool a(bool flag)
+        public static bool a(bool strictCheck)
         {
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
-                if (flag)
+                if (strictCheck)
                 {
                     return ThemeRenderer.a();
                 }
@@ -142,9 +142,9 @@ namespace Janus.Windows.Schedule
         /// </summary>
         private static bool d()
         {
-            int num = NativeMethods.GetThemeAppProperties();
-            bool flag = (num & 1) != 0;
-            return flag && NativeMethods.IsAppThemed();
+            int appProperties = NativeMethods.GetThemeAppProperties();
+            bool nonClientAllowed = (appProperties & 1) != 0;
+            return nonClientAllowed && NativeMethods.IsAppThemed();
         }
 
         /// <summary>
