@@ -393,7 +393,7 @@ namespace Janus.Windows.Schedule
 				return items.IsSynchronized;
 			}
 		}
-		internal ArrayList GetAppointments(DateRange daterange, bool flag)
+		internal ArrayList GetAppointments(DateRange daterange, bool sortByTime)
 		{
 			if (!schedule.Created)
 			{
@@ -453,8 +453,8 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			// flag selects AppointmentTimeComparer; otherwise AppointmentDateComparer is used.
-			if (flag)
+			// sortByTime selects AppointmentTimeComparer; otherwise AppointmentDateComparer is used.
+			if (sortByTime)
 			{
 				AppointmentTimeComparer comparer = new AppointmentTimeComparer();
 				arraylist.Sort(comparer);
@@ -466,7 +466,7 @@ namespace Janus.Windows.Schedule
 			}
 			return arraylist;
 		}
-		internal ArrayList GetAppointments(DateRange daterange, bool flag, ScheduleAppointmentOwner scheduleappointmentowner)
+		internal ArrayList GetAppointments(DateRange daterange, bool sortByTime, ScheduleAppointmentOwner scheduleappointmentowner)
 		{
 			if (!schedule.Created)
 			{
@@ -503,7 +503,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			if (flag)
+			if (sortByTime)
 			{
 				AppointmentTimeComparer comparer = new AppointmentTimeComparer();
 				arraylist.Sort(comparer);
@@ -547,7 +547,7 @@ namespace Janus.Windows.Schedule
 			}
 			return arraylist;
 		}
-		internal ArrayList GetAppointmentsBetween(ScheduleAppointment scheduleappointment, ScheduleAppointment scheduleappointment2, object obj)
+		internal ArrayList GetAppointmentsBetween(ScheduleAppointment scheduleappointment, ScheduleAppointment scheduleappointment2, object ownerValue)
 		{
 			ArrayList arraylist = new ArrayList();
 			if (scheduleappointment == scheduleappointment2)
@@ -568,9 +568,9 @@ namespace Janus.Windows.Schedule
 				}
 				if (i > 0)
 				{
-					// Only entries within the span whose owner equals obj are kept. The boundary
+					// Only entries within the span whose owner equals ownerValue are kept. The boundary
 					// appointments themselves are also filtered.
-					if ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj))))
+					if ((scheduleappointment3.Owner == ownerValue || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(ownerValue))))
 					{
 						arraylist.Add(scheduleappointment3);
 					}
@@ -578,7 +578,7 @@ namespace Janus.Windows.Schedule
 			}
 			return arraylist;
 		}
-		internal ArrayList GetAppointments(DateRange daterange, object obj)
+		internal ArrayList GetAppointments(DateRange daterange, object ownerValue)
 		{
 			if (!schedule.Created)
 			{
@@ -591,7 +591,7 @@ namespace Janus.Windows.Schedule
 				if (!scheduleappointment.IsRecurring && scheduleappointment.EndTime >= daterange.Start && scheduleappointment.StartTime <= daterange.End)
 				{
 					scheduleappointmentowner = schedule.GetOwner(scheduleappointment.Owner);
-					if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
+					if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(ownerValue))
 					{
 						arraylist.Add(scheduleappointment);
 					}
@@ -603,7 +603,7 @@ namespace Janus.Windows.Schedule
 					break;
 				}
 			}
-			bool flag = false;
+			bool occurrenceFound = false;
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
 				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
@@ -614,9 +614,9 @@ namespace Janus.Windows.Schedule
 						if (schedule.multiOwner && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
 						{
 							scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
-							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(obj))
+							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(ownerValue))
 							{
-								flag = true;
+								occurrenceFound = true;
 								if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									arraylist.Add(scheduleappointment3);
@@ -628,7 +628,7 @@ namespace Janus.Windows.Schedule
 			}
 			// The result is sorted only when a recurring occurrence matched the owner. Otherwise
 			// it keeps the order of sortedItems.
-			if (flag)
+			if (occurrenceFound)
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
@@ -661,13 +661,13 @@ namespace Janus.Windows.Schedule
 					break;
 				}
 			}
-			bool flag = false;
+			bool occurrenceFound = false;
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
 				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
 				if (ascheduleappointment != null)
 				{
-					flag = true;
+					occurrenceFound = true;
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
 						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
@@ -677,9 +677,9 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			// flag is set as soon as any pattern returns occurrences, even if none of them falls
+			// occurrenceFound is set as soon as any pattern returns occurrences, even if none of them falls
 			// inside the range.
-			if (flag)
+			if (occurrenceFound)
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
@@ -724,7 +724,7 @@ namespace Janus.Windows.Schedule
 					break;
 				}
 			}
-			bool flag = false;
+			bool occurrenceFound = false;
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
 				if (scheduleappointment2.RecurrencePattern != null)
@@ -744,7 +744,7 @@ namespace Janus.Windows.Schedule
 								{
 									continue;
 								}
-								flag = true;
+								occurrenceFound = true;
 								if (!this.Schedule.IsAppointmentVisible(scheduleappointment3))
 								{
 									continue;
@@ -752,7 +752,7 @@ namespace Janus.Windows.Schedule
 								arraylist.Add(scheduleappointment3);
 								continue;
 							}
-							flag = true;
+							occurrenceFound = true;
 							if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
 							{
 								arraylist.Add(scheduleappointment3);
@@ -761,7 +761,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			if (flag)
+			if (occurrenceFound)
 			{
 				if (schedule.View == ScheduleView.Day || schedule.View == ScheduleView.WorkWeek)
 				{
@@ -776,7 +776,7 @@ namespace Janus.Windows.Schedule
 			}
 			return arraylist;
 		}
-		private void OnAppointmentChanged(object obj, AppointmentChangeEventArgs appointmentchangeeventargs)
+		private void OnAppointmentChanged(object sender, AppointmentChangeEventArgs appointmentchangeeventargs)
 		{
 			// Only appointments already in sortedItems are moved. Removing the entry and
 			// reinserting it puts it back at the place its changed values require.
@@ -787,7 +787,7 @@ namespace Janus.Windows.Schedule
 				sortedItems.Insert(this.FindInsertIndex(appointmentchangeeventargs.Appointment, 0, sortedItems.Count - 1, comparer, 0), appointmentchangeeventargs.Appointment);
 			}
 		}
-		internal ArrayList GetAppointmentsAt(DateTime datetime, object obj)
+		internal ArrayList GetAppointmentsAt(DateTime datetime, object ownerValue)
 		{
 			if (!schedule.Created)
 			{
@@ -798,7 +798,7 @@ namespace Janus.Windows.Schedule
 			{
 				// An appointment starting before or on the given time's date and ending at or
 				// after it counts, except when akb equals the time and EndTime differs from akd.
-				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == obj || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(obj)))) && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
+				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == ownerValue || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(ownerValue)))) && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
 				{
 					arraylist.Add(scheduleappointment);
 				}
@@ -812,7 +812,7 @@ namespace Janus.Windows.Schedule
 				{
 					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
 					{
-						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == obj || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(obj)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == ownerValue || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(ownerValue)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
 						{
 							arraylist.Add(scheduleappointment3);
 						}
@@ -951,32 +951,32 @@ namespace Janus.Windows.Schedule
 			sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, comparer, 0), scheduleappointment);
 		}
 		/// <summary>
-		/// Binary search on sortedItems between positions i and j inclusive. It returns the
+		/// Binary search on sortedItems between positions low and high inclusive. It returns the
 		/// position where the appointment belongs under the comparer. On an empty range it returns
-		/// i. On an equal element it returns that element's position, so the new entry goes before
+		/// low. On an equal element it returns that element's position, so the new entry goes before
 		/// it. Example: with starts 9:00, 10:00, 11:00 and a new 10:30, the middle (10:00) compares
 		/// lower, the search narrows to position 2, 11:00 compares higher, and the result is 2.
 		/// </summary>
-		private int FindInsertIndex(ScheduleAppointment scheduleappointment, int i, int j, AppointmentDateComparer comparer, int k)
+		private int FindInsertIndex(ScheduleAppointment scheduleappointment, int low, int high, AppointmentDateComparer comparer, int middle)
 		{
-			if (i > j)
+			if (low > high)
 			{
-				return i;
+				return low;
 			}
-			// (j + i) / 2 cannot overflow here, because both bounds lie within an ArrayList's
+			// (high + low) / 2 cannot overflow here, because both bounds lie within an ArrayList's
 			// count.
-			k = (j + i) / 2;
-			ScheduleAppointment scheduleappointment2 = (ScheduleAppointment)sortedItems[k];
-			int l = comparer.Compare(scheduleappointment2, scheduleappointment);
-			if (l == 0)
+			middle = (high + low) / 2;
+			ScheduleAppointment scheduleappointment2 = (ScheduleAppointment)sortedItems[middle];
+			int comparison = comparer.Compare(scheduleappointment2, scheduleappointment);
+			if (comparison == 0)
 			{
-				return k;
+				return middle;
 			}
-			if (l > 0)
+			if (comparison > 0)
 			{
-				return this.FindInsertIndex(scheduleappointment, i, k - 1, comparer, k);
+				return this.FindInsertIndex(scheduleappointment, low, middle - 1, comparer, middle);
 			}
-			return this.FindInsertIndex(scheduleappointment, k + 1, j, comparer, k);
+			return this.FindInsertIndex(scheduleappointment, middle + 1, high, comparer, middle);
 		}
 		public void Add(DateTime appointmentStart)
 		{
