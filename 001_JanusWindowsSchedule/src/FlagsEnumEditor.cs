@@ -170,7 +170,7 @@ namespace Janus.Windows.Schedule
         void editor_ItemCheck(object sender, ItemCheckEventArgs e)
         {
             CheckedListBox cbl = (CheckedListBox)sender;
-            object colItem = (object)cbl.Items[e.Index];
+            object colItem = cbl.Items[e.Index];
             if (colItem.GetType() == typeof(ThemedArea) || colItem.GetType() == typeof(AllowAppointmentDrag))
             {
                 // Items are compared through Utilities.Compare against the stored none/all values of

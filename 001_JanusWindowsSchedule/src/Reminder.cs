@@ -79,16 +79,16 @@ namespace Janus.Windows.Schedule
     /// </summary>
     void IJanusXmlLayoutsSupport.Deserialize(JanusLayoutReader info)
     {
-      this.enabled = (bool) JanusLayoutReader.GetPropertyValue(info, "Enabled", typeof (bool), (object) false);
-      this.reminderInterval = (TimeSpan) JanusLayoutReader.GetPropertyValue(info, "SnoozedInterval", typeof (TimeSpan), (object) new TimeSpan(0, 15, 0));
-      this.snoozedInterval = (TimeSpan) JanusLayoutReader.GetPropertyValue(info, "ReminderInterval", typeof (TimeSpan), (object) new TimeSpan(0, 5, 0));
-      this.occurrence = (bool) JanusLayoutReader.GetPropertyValue(info, "Occurrence", typeof (bool), (object) true);
+      this.enabled = (bool) JanusLayoutReader.GetPropertyValue(info, "Enabled", typeof (bool), false);
+      this.reminderInterval = (TimeSpan) JanusLayoutReader.GetPropertyValue(info, "SnoozedInterval", typeof (TimeSpan), new TimeSpan(0, 15, 0));
+      this.snoozedInterval = (TimeSpan) JanusLayoutReader.GetPropertyValue(info, "ReminderInterval", typeof (TimeSpan), new TimeSpan(0, 5, 0));
+      this.occurrence = (bool) JanusLayoutReader.GetPropertyValue(info, "Occurrence", typeof (bool), true);
       // Snooze state is read only when the reminder is an occurrence; otherwise those fields keep
       // their current values.
       if (!this.occurrence)
         return;
-      this.snoozed = (bool) JanusLayoutReader.GetPropertyValue(info, "Snoozed", typeof (bool), (object) false);
-      this.snoozedDateTime = (DateTime) JanusLayoutReader.GetPropertyValue(info, "SnoozedDateTime", typeof (DateTime), (object) DateTime.MaxValue);
+      this.snoozed = (bool) JanusLayoutReader.GetPropertyValue(info, "Snoozed", typeof (bool), false);
+      this.snoozedDateTime = (DateTime) JanusLayoutReader.GetPropertyValue(info, "SnoozedDateTime", typeof (DateTime), DateTime.MaxValue);
     }
 
     /// <summary>
@@ -98,20 +98,20 @@ namespace Janus.Windows.Schedule
     void IJanusXmlLayoutsSupport.Serialize(JanusLayoutWriter info)
     {
       if (this.enabled)
-        info.AddValue("Enabled", (object) this.enabled);
+        info.AddValue("Enabled", this.enabled);
       if (this.reminderInterval != new TimeSpan(0, 15, 0))
-        info.AddValue("SnoozedInterval", (object) this.reminderInterval);
+        info.AddValue("SnoozedInterval", this.reminderInterval);
       if (this.snoozedInterval != new TimeSpan(0, 5, 0))
-        info.AddValue("ReminderInterval", (object) this.snoozedInterval);
+        info.AddValue("ReminderInterval", this.snoozedInterval);
       if (!this.occurrence)
-        info.AddValue("Occurrence", (object) this.occurrence);
+        info.AddValue("Occurrence", this.occurrence);
       if (!this.occurrence)
         return;
       if (this.snoozed)
-        info.AddValue("Snoozed", (object) this.snoozed);
+        info.AddValue("Snoozed", this.snoozed);
       if (!(this.snoozedDateTime != DateTime.MaxValue))
         return;
-      info.AddValue("SnoozedDateTime", (object) this.snoozedDateTime);
+      info.AddValue("SnoozedDateTime", this.snoozedDateTime);
     }
 
     private void OnChanged(bool recurrenceDimension, bool collection)
@@ -227,7 +227,7 @@ namespace Janus.Windows.Schedule
         if (this.enabled == value)
           return;
         // Handlers can veto the change before the field is touched.
-        AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderEnabled, (object) value);
+        AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderEnabled, value);
         this.appointment.OnBeforeAppointmentChanges(e);
         if (e.Cancel)
           return;
@@ -278,7 +278,7 @@ namespace Janus.Windows.Schedule
       {
         if (this.reminderInterval == value)
           return;
-        AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderInterval, (object) value);
+        AppointmentChangeCancelEventArgs e = new AppointmentChangeCancelEventArgs(this.appointment, AppointmentChange.ReminderInterval, value);
         this.appointment.OnBeforeAppointmentChanges(e);
         if (e.Cancel)
           return;

@@ -501,7 +501,7 @@ namespace Janus.Windows.Schedule
             {
                 ScheduleFormatStyle scheduleFormatStyle = (ScheduleFormatStyle)component;
                 // A format style gets a name only when it belongs to ownerSchedule.
-                if ((object)scheduleFormatStyle.Schedule == (object)ownerSchedule)
+                if (scheduleFormatStyle.Schedule == ownerSchedule)
                     str = scheduleFormatStyle.Key;
             }
             return str;
@@ -539,9 +539,9 @@ namespace Janus.Windows.Schedule
                 if (comparer == null)
                 {
                     if (value1 == DBNull.Value)
-                        value1 = (object)null;
+                        value1 = null;
                     if (value2 == DBNull.Value)
-                        value2 = (object)null;
+                        value2 = null;
                     if (value1 is string && value2 is string)
                     {
                         result = string.Compare((string)value1, (string)value2, ignoreCase, System.Globalization.CultureInfo.CurrentCulture);
@@ -581,8 +581,8 @@ namespace Janus.Windows.Schedule
         {
             if (!(text is string) || !(value is string))
                 return false;
-            text = (object)((string)text).ToUpper();
-            value = (object)((string)value).ToUpper();
+            text = ((string)text).ToUpper();
+            value = ((string)value).ToUpper();
             if (((string)text).IndexOf((string)value) > -1)
                 return true;
             return false;
@@ -592,8 +592,8 @@ namespace Janus.Windows.Schedule
         {
             if (!(text is string) || !(value is string))
                 return false;
-            text = (object)((string)text).ToUpper();
-            value = (object)((string)value).ToUpper();
+            text = ((string)text).ToUpper();
+            value = ((string)value).ToUpper();
             return ((string)text).EndsWith((string)value);
         }
 
@@ -601,8 +601,8 @@ namespace Janus.Windows.Schedule
         {
             if (!(text is string) || !(value is string))
                 return false;
-            text = (object)((string)text).ToUpper();
-            value = (object)((string)value).ToUpper();
+            text = ((string)text).ToUpper();
+            value = ((string)value).ToUpper();
             return ((string)text).StartsWith((string)value);
         }
 

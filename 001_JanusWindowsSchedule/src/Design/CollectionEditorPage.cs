@@ -610,7 +610,7 @@ namespace Janus.Windows.Schedule.Design
 			// name is used.
 			if(key.Length > 0)
 				return "[" + index + "] " + key;
-			return "[" + index + "]" + ((object)obj).GetType().Name;
+			return "[" + index + "]" + obj.GetType().Name;
 		}
 		#endregion
 
