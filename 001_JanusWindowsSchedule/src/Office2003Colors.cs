@@ -171,8 +171,7 @@ namespace Janus.Windows.Schedule
         {
             if (bounds.Width > 0 && bounds.Height > 0)
             {
-                Brush brush = new LinearGradientBrush(bounds, this.atv, this.att, angle);
-                return brush;
+                return new LinearGradientBrush(bounds, this.atv, this.att, angle);
             }
             return new SolidBrush(this.att);
         }

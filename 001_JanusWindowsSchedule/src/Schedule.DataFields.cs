@@ -951,8 +951,7 @@ namespace Janus.Windows.Schedule
 
 						if (p != null)
 						{
-							TypeCode tc = Type.GetTypeCode(p.PropertyType);
-							return tc;
+							return Type.GetTypeCode(p.PropertyType);
 						}
 					}
 				}

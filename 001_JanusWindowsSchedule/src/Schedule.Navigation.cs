@@ -528,8 +528,7 @@ namespace Janus.Windows.Schedule
                 {
                     daysBack = 7 - (firstDay - day_of_week);
                 }
-                DateTime result = dateTime.Subtract(new TimeSpan(daysBack, 0, 0, 0));
-                return result;
+                return dateTime.Subtract(new TimeSpan(daysBack, 0, 0, 0));
             }
             if (dateTime.Date < this.minDate.Date)
             {
@@ -985,8 +984,7 @@ namespace Janus.Windows.Schedule
             {
                 if (appointmentCalendarItem.GetDate() == dateTime && appointmentCalendarItem.GetOwner() == owner)
                 {
-                    ScheduleHourRangeCollection result = appointmentCalendarItem.GetHourRanges();
-                    return result;
+                    return appointmentCalendarItem.GetHourRanges();
                 }
             }
             return new ScheduleHourRangeCollection(this);

@@ -1548,8 +1548,7 @@ namespace Janus.Windows.Schedule
             // BlendColors returns the blend colour itself, because an empty second colour hands
             // back the first.
             if (BackColor.IsEmpty && EffectiveBlend == 0) return BackColor;
-			Color color = BlendColors(BlendColor, BackColor, EffectiveBlend);
-			return color;
+			return BlendColors(BlendColor, BackColor, EffectiveBlend);
 		}
 
 		[Description("Represents the alpha component that will be applied to colors in the FormatStyle."), DefaultValue(-1)]

@@ -300,9 +300,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            bool flag;
-            flag = ThemeRenderer.a(graphics, r, 3, state);
-            return flag && ThemeRenderer.a(graphics, r, 9, state);
+            return ThemeRenderer.a(graphics, r, 3, state) && ThemeRenderer.a(graphics, r, 9, state);
         }
 
         public static bool c(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -398,9 +396,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            bool flag;
-            flag = ThemeRenderer.a(graphics, r, 2, state);
-            return flag && ThemeRenderer.a(graphics, r, 8, state);
+            return ThemeRenderer.a(graphics, r, 2, state) && ThemeRenderer.a(graphics, r, 8, state);
         }
 
         public static bool g(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
