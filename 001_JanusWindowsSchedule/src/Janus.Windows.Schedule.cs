@@ -1021,17 +1021,17 @@ namespace Janus.Windows.Schedule
         /// </summary>
         internal void WhenAppointmentLoaded(ScheduleAppointment sa, JanusLayoutReader reader)
         {
-            object obj = this.listManager.List[sa.index];
+            object row = this.listManager.List[sa.index];
             // BeginEdit and EndEdit bracket every write below, so an IEditableObject item receives
             // the standard members and all field values as one edit.
-            if (obj is IEditableObject)
-                ((IEditableObject)obj).BeginEdit();
+            if (row is IEditableObject)
+                ((IEditableObject)row).BeginEdit();
 
-            this.SetValue(obj, GetStartMember(), sa.startTime);
-            this.SetValue(obj, GetEndMember(), sa.EndTime);
-            this.SetValue(obj, GetTextMember(), sa.Text);
-            this.SetValue(obj, GetOwnerMember(), sa.Owner);
-            this.SetValue(obj, GetDescriptionMember(), sa.Description);
+            this.SetValue(row, GetStartMember(), sa.startTime);
+            this.SetValue(row, GetEndMember(), sa.EndTime);
+            this.SetValue(row, GetTextMember(), sa.Text);
+            this.SetValue(row, GetOwnerMember(), sa.Owner);
+            this.SetValue(row, GetDescriptionMember(), sa.Description);
 
             // i must advance for every field, including those with no stored value. If it did not,
             // every later field would read the key written for a different field.
@@ -1042,11 +1042,11 @@ namespace Janus.Windows.Schedule
                 value = JanusLayoutReader.GetPropertyValue(reader, global::b.a("ᒯᓒᓎᓕᓍ") + i, field.Type, null);
                 // A missing or null stored value leaves the item's member as it was.
                 if (value != null)
-                    this.SetValue(obj, field.DataMember, value);
+                    this.SetValue(row, field.DataMember, value);
                 ++i;
             }
-            if (obj is IEditableObject)
-                ((IEditableObject)obj).EndEdit();
+            if (row is IEditableObject)
+                ((IEditableObject)row).EndEdit();
             // With a filter condition applied, only appointments the filter accepts are added to
             // zb. forceSchedule is set while Filter runs only when the appointment has no
             // Schedule, and it is cleared after the add.

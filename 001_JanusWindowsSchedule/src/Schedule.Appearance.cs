@@ -1204,12 +1204,12 @@ namespace Janus.Windows.Schedule
                 {
                     // The previous owner is captured once and passed to every DroppingAppointment
                     // event.
-                    object obj = draggedAppointment.Owner;
+                    object previousOwner = draggedAppointment.Owner;
                     foreach(ScheduleAppointment app in ss)
                     {
                         object lastOwner = app.customObject;
                         app.customObject = abh.Value;
-                        DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, obj);
+                        DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, previousOwner);
                         OnDroppingAppointment(args);
                         if(!args.Cancel)
                         {

@@ -75,9 +75,9 @@ namespace Janus.Windows.Schedule
                     if (ownerProperty != null && !ownerProperty.IsReadOnly)
                     {
                         // A null owner isn't written, so the item keeps its previous owner value.
-                        object obj = appointment.Owner;
-                        if (obj != null)
-                            ownerProperty.SetValue(view, obj);
+                        object owner = appointment.Owner;
+                        if (owner != null)
+                            ownerProperty.SetValue(view, owner);
                     }
 
                     if (!appointment.IsEditing && view is IEditableObject)

@@ -1162,21 +1162,21 @@ namespace Janus.Windows.Schedule
 				// itself or its underlying DataRow, so callers may pass either one.
 				foreach (ScheduleAppointment row in this.allAppointments)
 				{
-					object obj = row.DataRow;
-					if (obj is DataRowView)
+					object dataItem = row.DataRow;
+					if (dataItem is DataRowView)
 					{
-						if (obj.Equals(dataRow))
+						if (dataItem.Equals(dataRow))
 						{
 							return row;
 						}
-						else if (((DataRowView) obj).Row.Equals(dataRow))
+						else if (((DataRowView) dataItem).Row.Equals(dataRow))
 						{
 							return row;
 						}
 					}
 					else
 					{
-						if (dataRow.Equals(obj))
+						if (dataRow.Equals(dataItem))
 						{
 							return row;
 						}

@@ -428,7 +428,7 @@ namespace Janus.Windows.Schedule
         }
         internal bool Evaluate(ScheduleAppointment Appoinment)
         {
-            object obj = Appoinment.DataRow;
+            object dataRow = Appoinment.DataRow;
 
             // A rule outside a schedule, or with neither a field nor a filter, matches every
             // appointment.
@@ -445,7 +445,7 @@ namespace Janus.Windows.Schedule
             // they do not match.
             if (Appoinment.HasValues)
                 objectField = Appoinment.GetValue((ScheduleField)m_field);
-            else if (obj == null)
+            else if (dataRow == null)
                 return false;
             else
                 objectField = this.Schedule.GetFieldValue(Appoinment, m_field);
