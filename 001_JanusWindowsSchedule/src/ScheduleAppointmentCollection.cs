@@ -47,8 +47,8 @@ namespace Janus.Windows.Schedule
 			// Keys are read as ScheduleAppointment0, ScheduleAppointment1 and so on, and reading
 			// stops at the first missing number. Any appointments after a gap in the numbering are
 			// never restored.
-			Janus.Windows.Common.Layouts.PropertyValue apropertyvalue = info[ "ScheduleAppointment" + i];
-			while (apropertyvalue != null)
+			Janus.Windows.Common.Layouts.PropertyValue propertyValue = info[ "ScheduleAppointment" + i];
+			while (propertyValue != null)
 			{
 				ScheduleAppointment scheduleappointment = new ScheduleAppointment();
 				scheduleappointment.appointmentCollection = this;
@@ -58,13 +58,13 @@ namespace Janus.Windows.Schedule
 				items.Add(scheduleappointment);
 				i++;
 				schedule.AppointmentCollectionAction(this, scheduleappointment, EditType.Add);
-				apropertyvalue.DeserializeObject(scheduleappointment);
+				propertyValue.DeserializeObject(scheduleappointment);
 				// The appointment's own values were read by DeserializeObject above.
 				// The binary search runs over the entries sorted so far, so each restored
 				// appointment goes straight to its sorted place and the list never needs a full
 				// sort.
 				sortedItems.Insert(this.FindInsertIndex(scheduleappointment, 0, sortedItems.Count - 1, sortComparer, 0), scheduleappointment);
-				apropertyvalue = info[ "ScheduleAppointment" + i];
+				propertyValue = info[ "ScheduleAppointment" + i];
 				AppointmentEventArgs appointmenteventargs = new AppointmentEventArgs(scheduleappointment);
 				schedule.FireAppointmentAdded(appointmenteventargs.Appointment);
 			}
@@ -430,24 +430,24 @@ namespace Janus.Windows.Schedule
 				RecurrencePattern recurrencepattern = scheduleappointment2.RecurrencePattern;
 				// Occurrences are generated for a range one day longer than asked for, then
 				// filtered back against the original bounds below.
-				ScheduleAppointment[] ascheduleappointment = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+				if (occurrences != null)
 				{
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
-						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
+						if (occurrence.EndTime >= daterange.Start && occurrence.StartTime <= daterange.End)
 						{
 							if (schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
-								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+								scheduleappointmentowner = schedule.GetOwner(occurrence.Owner);
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(occurrence))
 								{
-									arraylist.Add(scheduleappointment3);
+									arraylist.Add(occurrence);
 								}
 							}
-							else if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+							else if (schedule != null && this.Schedule.IsAppointmentVisible(occurrence))
 							{
-								arraylist.Add(scheduleappointment3);
+								arraylist.Add(occurrence);
 							}
 						}
 					}
@@ -491,14 +491,14 @@ namespace Janus.Windows.Schedule
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
 				RecurrencePattern recurrencepattern = scheduleappointment2.RecurrencePattern;
-				ScheduleAppointment[] ascheduleappointment = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = recurrencepattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+				if (occurrences != null)
 				{
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
-						if ((scheduleappointment3.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(scheduleappointment3.Owner))) && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+						if ((occurrence.Owner == scheduleappointmentowner.Value || (scheduleappointmentowner.Value != null && scheduleappointmentowner.Value.Equals(occurrence.Owner))) && occurrence.EndTime >= daterange.Start && occurrence.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(occurrence))
 						{
-							arraylist.Add(scheduleappointment3);
+							arraylist.Add(occurrence);
 						}
 					}
 				}
@@ -606,20 +606,20 @@ namespace Janus.Windows.Schedule
 			bool occurrenceFound = false;
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
-				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (occurrences != null)
 				{
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
-						if (schedule.multiOwner && scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End)
+						if (schedule.multiOwner && occurrence.EndTime >= daterange.Start && occurrence.StartTime <= daterange.End)
 						{
-							scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
+							scheduleappointmentowner = schedule.GetOwner(occurrence.Owner);
 							if (scheduleappointmentowner != null && scheduleappointmentowner.IsValueEqual(ownerValue))
 							{
 								occurrenceFound = true;
-								if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+								if (schedule != null && this.Schedule.IsAppointmentVisible(occurrence))
 								{
-									arraylist.Add(scheduleappointment3);
+									arraylist.Add(occurrence);
 								}
 							}
 						}
@@ -664,15 +664,15 @@ namespace Janus.Windows.Schedule
 			bool occurrenceFound = false;
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
-				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (occurrences != null)
 				{
 					occurrenceFound = true;
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
-						if (scheduleappointment3.EndTime >= daterange.Start && scheduleappointment3.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+						if (occurrence.EndTime >= daterange.Start && occurrence.StartTime <= daterange.End && schedule != null && this.Schedule.IsAppointmentVisible(occurrence))
 						{
-							arraylist.Add(scheduleappointment3);
+							arraylist.Add(occurrence);
 						}
 					}
 				}
@@ -729,33 +729,33 @@ namespace Janus.Windows.Schedule
 			{
 				if (scheduleappointment2.RecurrencePattern != null)
 				{
-					ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
-					if (ascheduleappointment != null)
+					ScheduleAppointment[] occurrences = scheduleappointment2.RecurrencePattern.GetOccurrences(new DateRange(daterange.Start, daterange.End.AddDays(1D)));
+					if (occurrences != null)
 					{
-						foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+						foreach (ScheduleAppointment occurrence in occurrences)
 						{
 							// This test looks at the recurring master's times, not the
 							// occurrence's. When it fails, the occurrence is still added, with
 							// only the j check applied.
 							if (scheduleappointment2.EndTime >= daterange.Start && scheduleappointment2.StartTime.Date <= daterange.End && schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
+								scheduleappointmentowner = schedule.GetOwner(occurrence.Owner);
 								if (scheduleappointmentowner != null && !scheduleappointmentowner.Visible)
 								{
 									continue;
 								}
 								occurrenceFound = true;
-								if (!this.Schedule.IsAppointmentVisible(scheduleappointment3))
+								if (!this.Schedule.IsAppointmentVisible(occurrence))
 								{
 									continue;
 								}
-								arraylist.Add(scheduleappointment3);
+								arraylist.Add(occurrence);
 								continue;
 							}
 							occurrenceFound = true;
-							if (schedule != null && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+							if (schedule != null && this.Schedule.IsAppointmentVisible(occurrence))
 							{
-								arraylist.Add(scheduleappointment3);
+								arraylist.Add(occurrence);
 							}
 						}
 					}
@@ -776,15 +776,15 @@ namespace Janus.Windows.Schedule
 			}
 			return arraylist;
 		}
-		private void OnAppointmentChanged(object sender, AppointmentChangeEventArgs appointmentchangeeventargs)
+		private void OnAppointmentChanged(object sender, AppointmentChangeEventArgs e)
 		{
 			// Only appointments already in sortedItems are moved. Removing the entry and
 			// reinserting it puts it back at the place its changed values require.
-			if (sortedItems.Contains(appointmentchangeeventargs.Appointment))
+			if (sortedItems.Contains(e.Appointment))
 			{
-				sortedItems.Remove(appointmentchangeeventargs.Appointment);
+				sortedItems.Remove(e.Appointment);
 				AppointmentDateComparer comparer = new AppointmentDateComparer();
-				sortedItems.Insert(this.FindInsertIndex(appointmentchangeeventargs.Appointment, 0, sortedItems.Count - 1, comparer, 0), appointmentchangeeventargs.Appointment);
+				sortedItems.Insert(this.FindInsertIndex(e.Appointment, 0, sortedItems.Count - 1, comparer, 0), e.Appointment);
 			}
 		}
 		internal ArrayList GetAppointmentsAt(DateTime datetime, object ownerValue)
@@ -807,14 +807,14 @@ namespace Janus.Windows.Schedule
 			DateRange daterange = new DateRange(datetime.Date, datetime.Date.AddDays(1D));
 			foreach (ScheduleAppointment scheduleappointment2 in schedule.RecurrenceAppointments)
 			{
-				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (occurrences != null)
 				{
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
-						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((scheduleappointment3.Owner == ownerValue || (scheduleappointment3.Owner != null && scheduleappointment3.Owner.Equals(ownerValue)))) && !(scheduleappointment3.endTime == datetime && scheduleappointment3.EndTime != scheduleappointment3.startTime) && schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
+						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime) && ((occurrence.Owner == ownerValue || (occurrence.Owner != null && occurrence.Owner.Equals(ownerValue)))) && !(occurrence.endTime == datetime && occurrence.EndTime != occurrence.startTime) && schedule != null && schedule.IsAppointmentVisible(occurrence))
 						{
-							arraylist.Add(scheduleappointment3);
+							arraylist.Add(occurrence);
 						}
 					}
 				}
@@ -852,24 +852,24 @@ namespace Janus.Windows.Schedule
 			DateRange daterange = new DateRange(datetime.Date, datetime.Date.AddDays(1D));
 			foreach (ScheduleAppointment scheduleappointment2 in this.Schedule.RecurrenceAppointments)
 			{
-				ScheduleAppointment[] ascheduleappointment = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
-				if (ascheduleappointment != null)
+				ScheduleAppointment[] occurrences = scheduleappointment2.RecurrencePattern.GetOccurrences(daterange);
+				if (occurrences != null)
 				{
-					foreach (ScheduleAppointment scheduleappointment3 in ascheduleappointment)
+					foreach (ScheduleAppointment occurrence in occurrences)
 					{
 						if (!(scheduleappointment2.StartTime.Date <= datetime && scheduleappointment2.EndTime >= datetime && scheduleappointment2.endTime == datetime && scheduleappointment2.EndTime != scheduleappointment2.startTime))
 						{
 							if (schedule.multiOwner)
 							{
-								scheduleappointmentowner = schedule.GetOwner(scheduleappointment3.Owner);
-								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(scheduleappointment3))
+								scheduleappointmentowner = schedule.GetOwner(occurrence.Owner);
+								if ((scheduleappointmentowner == null || scheduleappointmentowner.Visible) && this.Schedule.IsAppointmentVisible(occurrence))
 								{
-									arraylist.Add(scheduleappointment3);
+									arraylist.Add(occurrence);
 								}
 							}
-							else if (schedule != null && schedule.IsAppointmentVisible(scheduleappointment3))
+							else if (schedule != null && schedule.IsAppointmentVisible(occurrence))
 							{
-								arraylist.Add(scheduleappointment3);
+								arraylist.Add(occurrence);
 							}
 						}
 					}
