@@ -50,7 +50,7 @@ Public Class frmLogin
                 ErrorHandling.EndProgram()
             End If
             loginAttempts += 1
-            MsgBox("Invalid Username and/or Password!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Invalid") ' TASK 1273:  Changed message from Username to Username and/or Password
+            MsgBox("Invalid Username and/or Password!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Invalid")
             ' The count persists across clicks on one form instance, and the third failure closes
             ' the form through the Dispose check below.
             If loginAttempts = 3 Then
