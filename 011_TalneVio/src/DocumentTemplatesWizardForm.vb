@@ -340,12 +340,12 @@ Public Class DocumentTemplatesWizardForm
     End Function
 
     ''' <summary>
-    ''' num is the current tab index. Any Exit Function returns False, and True is returned only
+    ''' pageIndex is the current tab index. Any Exit Function returns False, and True is returned only
     ''' when every check for that page passes.
     ''' </summary>
-    Private Function ValidateTab(ByVal num As Integer, Optional ByVal msg As Boolean = True) As Boolean
+    Private Function ValidateTab(ByVal pageIndex As Integer, Optional ByVal msg As Boolean = True) As Boolean
         Dim sMsg As String
-        Select Case num
+        Select Case pageIndex
             Case 0
                 If Me.optImportDoc.Checked = False And Me.optImportTemplate.Checked = False And Me.optCreateTemplate.Checked = False Then
                     MsgBoxes.StandardMissingInfo("You must choose one of the options before clicking next.")
@@ -406,24 +406,24 @@ Public Class DocumentTemplatesWizardForm
         eTab6 = 5
     End Enum
 
-    Private Sub SetTab(ByVal num As Integer, Optional ByVal refresh As Boolean = False)
+    Private Sub SetTab(ByVal pageIndex As Integer, Optional ByVal refresh As Boolean = False)
         ' Errors in any step are skipped and the remaining steps still run.
         On Error Resume Next
         ' When already on the requested page and no refresh is asked for, the pages are not
         ' re-enabled. The panels are still recomputed below.
-        If Me.tabTemplates.SelectedIndex = num And Not refresh Then
+        If Me.tabTemplates.SelectedIndex = pageIndex And Not refresh Then
             Exit Sub
         Else
             ' Only the target page is enabled, so the other pages cannot be reached by clicking.
             For i As Integer = 0 To Me.tabTemplates.TabPages.Count - 1
-                If i = num Then
+                If i = pageIndex Then
                     Me.tabTemplates.TabPages.Item(i).Enabled = True
                 Else
                     Me.tabTemplates.TabPages.Item(i).Enabled = False
                 End If
             Next
         End If
-        Me.tabTemplates.SelectedIndex = num
+        Me.tabTemplates.SelectedIndex = pageIndex
         DeterminePanel()
         Me.tabTemplates.Focus()
     End Sub

@@ -162,19 +162,19 @@ Public Class RealEstateMDBImportForm
         End Try
     End Sub
 
-    Private Sub SetTab(ByVal num As Integer, ByVal movingforward As Boolean)
+    Private Sub SetTab(ByVal pageIndex As Integer, ByVal movingforward As Boolean)
         ' Selecting the current page again does nothing. That is how a failed validation keeps the
         ' wizard in place without re-running InitializeTab.
-        If tabWizard.SelectedIndex = num Then Exit Sub
+        If tabWizard.SelectedIndex = pageIndex Then Exit Sub
 
         If movingforward Then
             ' The Tag of the page being entered records the page it was reached from, and Previous
             ' returns there. It is written only on forward moves, so stepping back never
             ' overwrites the route.
-            tabWizard.TabPages(num).Tag = tabWizard.SelectedIndex
+            tabWizard.TabPages(pageIndex).Tag = tabWizard.SelectedIndex
         End If
 
-        tabWizard.SelectedIndex = num
+        tabWizard.SelectedIndex = pageIndex
 
         If tabWizard.SelectedIndex = 0 Then
             cmdPrevious.Enabled = False
@@ -198,12 +198,12 @@ Public Class RealEstateMDBImportForm
     End Sub
 
     ''' <summary>
-    ''' Returns the index of the page to show next, or num when a check fails. msg only affects the
+    ''' Returns the index of the page to show next, or pageIndex when a check fails. msg only affects the
     ''' page 0 warning.
     ''' </summary>
-    Private Function ValidateTab(ByVal num As Integer, Optional ByVal msg As Boolean = True) As Integer
-        ValidateTab = num
-        Select Case num
+    Private Function ValidateTab(ByVal pageIndex As Integer, Optional ByVal msg As Boolean = True) As Integer
+        ValidateTab = pageIndex
+        Select Case pageIndex
             Case Is = 0 'start
                 If optViewPreviousImports.Checked Then
                     ValidateTab = 1
@@ -251,9 +251,9 @@ Public Class RealEstateMDBImportForm
         End Select
 
         ' Page 0 has already chosen 1 or 2, and other pages advance by one. A failed check jumps
-        ' past this and returns num unchanged.
-        If ValidateTab = num Then
-            ValidateTab = num + 1
+        ' past this and returns pageIndex unchanged.
+        If ValidateTab = pageIndex Then
+            ValidateTab = pageIndex + 1
         End If
 InvalidTab:
     End Function

@@ -123,16 +123,16 @@ Partial Public Class RentRollImportForm
     ''' <summary>
     ''' Moving forward stores the page we came from in the target page's Tag, and cmdPrevious
     ''' follows that Tag back. Moving backward leaves Tags alone, so the back chain stays intact.
-    ''' Nothing is re-initialized when num is already selected, which is how a failed ValidateTab
+    ''' Nothing is re-initialized when pageIndex is already selected, which is how a failed ValidateTab
     ''' keeps the user on the same page.
     ''' </summary>
-    Private Sub SetTab(ByVal num As Integer, ByVal movingforward As Boolean)
-        If tabWizard.SelectedIndex = num Then Return
+    Private Sub SetTab(ByVal pageIndex As Integer, ByVal movingforward As Boolean)
+        If tabWizard.SelectedIndex = pageIndex Then Return
         If movingforward Then
-            tabWizard.TabPages.Item(num).Tag = tabWizard.SelectedIndex
+            tabWizard.TabPages.Item(pageIndex).Tag = tabWizard.SelectedIndex
         End If
 
-        tabWizard.SelectedIndex = num
+        tabWizard.SelectedIndex = pageIndex
         If tabWizard.SelectedIndex = 0 Then
             cmdPrevious.Enabled = False
         Else
@@ -146,20 +146,20 @@ Partial Public Class RentRollImportForm
         End If
 
         tabWizard.Focus()
-        InitializeTab(num)
+        InitializeTab(pageIndex)
 
     End Sub
 
-    Private Sub InitializeTab(ByVal num As Integer)
+    Private Sub InitializeTab(ByVal pageIndex As Integer)
         Try
-            Select Case num
+            Select Case pageIndex
                 Case eWizardPages.eMapFields
                     cmdNext.Text = "Import..."
                 Case Else
                     cmdNext.Text = "Next>>"
             End Select
 
-            Select Case num
+            Select Case pageIndex
                 Case eWizardPages.eMapFields
                     Try
                         ' Assigning lblFileName raises its TextChanged, which reloads the preview
@@ -203,12 +203,12 @@ Partial Public Class RentRollImportForm
     End Sub
 
     ''' <summary>
-    ''' Returns num unchanged when validation fails and num + 1 otherwise, so page order must match
+    ''' Returns pageIndex unchanged when validation fails and pageIndex + 1 otherwise, so page order must match
     ''' eWizardPages.
     ''' </summary>
-    Private Function ValidateTab(ByVal num As Integer, Optional ByVal msg As Boolean = True) As Integer
-        Dim retval As Integer = num
-        Select Case num
+    Private Function ValidateTab(ByVal pageIndex As Integer, Optional ByVal msg As Boolean = True) As Integer
+        Dim retval As Integer = pageIndex
+        Select Case pageIndex
             Case eWizardPages.eSelectExcelFile
                 If txtFileName.Text = "" Then
                     If msg Then
@@ -229,7 +229,7 @@ Partial Public Class RentRollImportForm
                 End If
         End Select
 
-        If retval = num Then retval = num + 1
+        If retval = pageIndex Then retval = pageIndex + 1
 
         Return retval
     End Function

@@ -195,21 +195,21 @@ Public Class SRImportRollbackForm
 
 	End Sub
 
-	Private Sub SetTab(ByVal num As Integer, ByVal movingforward As Boolean)
+	Private Sub SetTab(ByVal pageIndex As Integer, ByVal movingforward As Boolean)
 
 		Dim tw As Janus.Windows.UI.Tab.UITab
 		tw = Me.tabWizard
 
 		' Re-selecting the current page returns early, so InitializeTab cannot start the undo a
 		' second time.
-		If tw.SelectedIndex = num Then Exit Sub
+		If tw.SelectedIndex = pageIndex Then Exit Sub
 
 		If movingforward Then
 			' Records the page we came from on the page being entered.
-			tw.TabPages(num).Tag = tw.SelectedIndex
+			tw.TabPages(pageIndex).Tag = tw.SelectedIndex
 		End If
 
-		tw.SelectedIndex = num
+		tw.SelectedIndex = pageIndex
 		tw.Refresh()
 
 		InitializeTab()

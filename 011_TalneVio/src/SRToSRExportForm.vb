@@ -195,16 +195,16 @@ Public Class SRToSRExportForm
 
 #Region "Tab Navigation"
 
-    Private Sub SetTab(ByVal num As Integer, ByVal movingforward As Boolean)
+    Private Sub SetTab(ByVal pageIndex As Integer, ByVal movingforward As Boolean)
 
         ' A failed validation returns the current index, so nothing changes and InitializeTab does
         ' not run again. Running it again could restart the export.
-        If tabWizard.SelectedIndex = num Then Exit Sub
+        If tabWizard.SelectedIndex = pageIndex Then Exit Sub
         ' The page being left is stored on the target page, so Previous goes back to wherever the
         ' user came from, even after a jump. It is only written when moving forward, so going back
         ' does not overwrite it.
-        If movingforward = True Then tabWizard.TabPages(num).Tag = tabWizard.SelectedIndex
-        tabWizard.SelectedIndex = num
+        If movingforward = True Then tabWizard.TabPages(pageIndex).Tag = tabWizard.SelectedIndex
+        tabWizard.SelectedIndex = pageIndex
         If tabWizard.SelectedIndex = 0 Then
             cmdPrevious.Enabled = False
         Else
@@ -223,16 +223,16 @@ Public Class SRToSRExportForm
 
     End Sub
 
-    Private Function ValidateTab(ByVal num As Integer, Optional ByVal msg As Boolean = True) As Integer
-        Dim newnum As Integer = num
+    Private Function ValidateTab(ByVal pageIndex As Integer, Optional ByVal msg As Boolean = True) As Integer
+        Dim nextPageIndex As Integer = pageIndex
 
-        Select Case num
+        Select Case pageIndex
 
             Case eWizardPages.eChooseSRConfigFile
                 If txtFileName.Text = "" Then
                     Global.TalneVio.Global.MsgBoxes.StandardWarning("You must enter the server location of TalneVio.", "Missing Info")
                     cmdBrowse.Focus()
-                    Return newnum
+                    Return nextPageIndex
                 End If
                 ' For example, "\\server\SR" becomes "\\server\SR\bin\SRConfig.xml".
                 Dim sFileSpecification As String = txtFileName.Text & "\bin\SRConfig.xml"
@@ -240,7 +240,7 @@ Public Class SRToSRExportForm
                 If Not Global.FenriLio.Functions.Document.FileExists(sFileSpecification) Then
                     Global.TalneVio.Global.MsgBoxes.StandardWarning("Invalid server location of TalneVio.  Please correct.", "Invalid Info")
                     cmdBrowse.Focus()
-                    Return newnum
+                    Return nextPageIndex
                 End If
 
                 ' The current config and the selected one are both kept for the credential check
@@ -253,36 +253,36 @@ Public Class SRToSRExportForm
                 newconfiginfo = _newconfiginfo
 
                 If SRVB6DataImport.SRToSRDataExport.CheckDBVersion(_oldconfiginfo, _newconfiginfo) = False Then
-                    Return newnum
+                    Return nextPageIndex
                 End If
 
             Case eWizardPages.eEnterUserNameAndPassword
                 If txtUserID.Text = "" Then
                     MsgBox("You must enter a username!", MsgBoxStyle.Exclamation, "Missing Info")
                     txtUserID.Focus()
-                    Return newnum
+                    Return nextPageIndex
                 End If
                 If txtPassword.Text = "" Then
                     MsgBox("You must enter a password!", MsgBoxStyle.Exclamation, "Missing Info")
                     txtPassword.Focus()
-                    Return newnum
+                    Return nextPageIndex
                 End If
 
                 ' This relies on both configs stored on the previous page. That page is always
                 ' validated first, because forward moves only happen through Next.
                 If SRVB6DataImport.SRToSRDataExport.CheckUserCredentials(oldconfiginfo, newconfiginfo, txtUserID.Text, txtPassword.Text) = False Then
 
-                    Return newnum
+                    Return nextPageIndex
                 End If
 
         End Select
 
-        ' A case may set newnum to jump to another page. Otherwise the wizard moves to the next
+        ' A case may set nextPageIndex to jump to another page. Otherwise the wizard moves to the next
         ' page.
-        If newnum = num Then 'not a jump.  move to next tab.
-            newnum = num + 1
+        If nextPageIndex = pageIndex Then 'not a jump.  move to next tab.
+            nextPageIndex = pageIndex + 1
         End If
-        Return newnum
+        Return nextPageIndex
 
     End Function
 

@@ -121,25 +121,25 @@ Public Class frmProfileWizard
     ''' saved first, so its choices are captured before the selection moves. On Error Resume Next
     ''' hides any failure in these steps.
     ''' </summary>
-    Private Sub SetTab(ByVal num As eProfileTabs, Optional ByVal refresh As Boolean = False)
+    Private Sub SetTab(ByVal profileTab As eProfileTabs, Optional ByVal refresh As Boolean = False)
         On Error Resume Next
         If Not FirstLoad Then
             SaveTab(uiTabProfileControl.SelectedTab.Index)
         End If
         ' The save above still runs when the tab does not change; pass refresh to reapply the
         ' button states anyway.
-        If uiTabProfileControl.SelectedIndex = num And Not refresh Then Exit Sub
-        uiTabProfileControl.SelectedIndex = num
+        If uiTabProfileControl.SelectedIndex = profileTab And Not refresh Then Exit Sub
+        uiTabProfileControl.SelectedIndex = profileTab
         uiTabProfileControl.Focus()
         ' A commercial profile ends after Criteria B, because SaveTab hides C, D and E for it.
         ' Search replaces Next on Criteria B for it.
-        If num = eProfileTabs.eCriteriaE Or (num = eProfileTabs.eCriteriaB And optCommercial.Checked) Then
+        If profileTab = eProfileTabs.eCriteriaE Or (profileTab = eProfileTabs.eCriteriaB And optCommercial.Checked) Then
             'criteria E or commercial B next = search
             cmdNext.Text = "Search"
         Else
             cmdNext.Text = "Next -->"
         End If
-        If num = eProfileTabs.eType Then
+        If profileTab = eProfileTabs.eType Then
             cmdPrevious.Enabled = False
         Else
             cmdPrevious.Enabled = True
