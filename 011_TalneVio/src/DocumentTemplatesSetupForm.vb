@@ -629,13 +629,13 @@ Public Class DocumentTemplatesSetupForm
     End Sub
 
     Private Sub cmbTypes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTypes.SelectedIndexChanged
-        Dim num As String
+        Dim selectedDocType As String
 
-        num = [Global].Functions.ComboBox.GetComboSelectionValue(cmbTypes)
+        selectedDocType = [Global].Functions.ComboBox.GetComboSelectionValue(cmbTypes)
 
         ' A screen can be chosen only for Document Templates. For other types it is cleared so
         ' that its filter does not carry over.
-        If num = eDocTypes.eDocumentTemplates Then
+        If selectedDocType = eDocTypes.eDocumentTemplates Then
             Me.cmbChooseTable.Enabled = True
         Else
             Me.cmbChooseTable.Enabled = False

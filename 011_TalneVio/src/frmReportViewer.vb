@@ -413,7 +413,7 @@ Public Class frmReportViewer
     ''' </summary>
     Public Function loadPropFactSheet(ByVal pReportCriteria As ZallaLix.clsReportCriteria, ByVal f As frmReportWizard) As Boolean
         Dim myReport As New ReportDocument
-        Dim ds2 As New DataSet
+        Dim dsLogo As New DataSet
         Dim ds3 As New DataSet
         Dim ds As New DataSet
         Dim sr As New SRBLReports()
@@ -503,16 +503,16 @@ Public Class frmReportViewer
 
             ' The snapshot passes the property's UC here, where the calculation styles below pass
             ' 1.
-            ds2 = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
-            ds2.Tables(0).TableName = "vw_Crystal_PropertyData"
-            If ds2 Is Nothing Then
+            dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+            dsLogo.Tables(0).TableName = "vw_Crystal_PropertyData"
+            If dsLogo Is Nothing Then
                 ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsImages2 dataset is Nothing before second merge with financials. "
             Else
-                If ds2.Tables(0).Rows.Count = 0 Then
+                If dsLogo.Tables(0).Rows.Count = 0 Then
                     ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsImages2 dataset is empty - no rows before second merge with financials. "
                 End If
             End If
-            myReportCriteria.PropertyFinancialDS.Merge(ds2)
+            myReportCriteria.PropertyFinancialDS.Merge(dsLogo)
             If Me.myReportCriteria.PropertyFinancialDS Is Nothing Then
                 ZallaLix.clsSYSATRAGlobal.strReportsError &= " The financials dataset is Nothing after second merge with financials. "
             Else
@@ -1047,7 +1047,7 @@ Public Class frmReportViewer
         Dim canView As Boolean
 
 
-        Dim ds2 As New DataSet
+        Dim dsLogo As New DataSet
         ' if the user didn't click anything and so didn't make a selection then
         ' create a value so it knows to INSTEAD of using the selected ids use the
         ' alleveryoneid that is above
@@ -1127,19 +1127,19 @@ Public Class frmReportViewer
                 dr.AcceptChanges()
                 ds.Merge(dr)
                 ' This is an uderstandable way of doing this type of transaction. 
-                ds2 = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+                dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
                 ' DataSet.Merge matches tables by name, so the logo table is renamed to the
                 ' contact table's name; its row then lands in that table instead of being added as
                 ' a new table.
-                ds2.Tables(0).TableName = "Crystal_GetContactInfo"
-                If ds2 Is Nothing Then
+                dsLogo.Tables(0).TableName = "Crystal_GetContactInfo"
+                If dsLogo Is Nothing Then
                     ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsImages2 dataset is Nothing before second merge with financials. "
                 Else
-                    If ds2.Tables(0).Rows.Count = 0 Then
+                    If dsLogo.Tables(0).Rows.Count = 0 Then
                         ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsImages2 dataset is empty - no rows before second merge with financials. "
                     End If
                 End If
-                ds.Merge(ds2)
+                ds.Merge(dsLogo)
             Case 14
                 Dim canEditDeal As Boolean
                 Dim canDeleteDeal As Boolean

@@ -295,17 +295,17 @@ SkipTest:
             Dim I As Integer
             Dim char1 As String
             '   Create the string.
-            Dim str1 As String = str
+            Dim result As String = str
             For I = 1 To Len(chars)
                 char1 = (Mid$(chars, I, 1))
                 '     Remove bad characters.
-                str1 = Replace( _
-                    Expression:=str1, _
+                result = Replace( _
+                    Expression:=result, _
                     Find:=char1, _
                     Replacement:="")
             Next I
             '  Show the remaining characters.
-            Return str1
+            Return result
         End Function
 
 

@@ -203,12 +203,12 @@ Public Class _Excel
     ''' Turns a 1-based column number into letters: 1 is A, 26 is Z, 27 is AA, 702 is ZZ. The If
     ''' treats any non-zero number as True; for 0 nothing is assigned and the result is Nothing.
     ''' </summary>
-    Private Function GetExcelColNum(ByVal num As Integer) As String
+    Private Function GetExcelColNum(ByVal columnNumber As Integer) As String
         Dim r As Integer
-        If num Then
-            num -= 1
-            r = num Mod 26
-            Dim q As Integer = num \ 26
+        If columnNumber Then
+            columnNumber -= 1
+            r = columnNumber Mod 26
+            Dim q As Integer = columnNumber \ 26
             GetExcelColNum = IIf((q > 0), Chr(65 + q - 1), "") & Chr(65 + r)
         End If
     End Function
