@@ -360,7 +360,7 @@ Public Class CommissionForm
         For i = 0 To gex.RowCount - 1
 
             ' Concatenating "" turns a null cell into an empty string before the comparisons.
-            cUC = CStr(gex.GetRow(i).Cells(columnname).Value & "")
+            cUC = gex.GetRow(i).Cells(columnname).Value & ""
             ' A numeric Text equal to the Value means the value list had no entry for this key, so
             ' the cell is showing the raw contact number.
             If IsNumeric(gex.GetRow(i).Cells(columnname).Text & "") Then

@@ -59,7 +59,7 @@ Public Class ContentViewControl
     ReadOnly Property DataSource() As TalneVioDataSet
         Get
             If Not mDataProvider Is Nothing Then
-                Return CType(mDataProvider, TalneVioDataSet)
+                Return mDataProvider
             Else
                 Return Nothing
             End If

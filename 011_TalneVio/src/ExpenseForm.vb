@@ -52,7 +52,7 @@ Public Class ExpenseForm
         frm = New ExpenseForm
 
         ' The caller is accessed late bound here, so it must expose a Text member.
-        frm.Text &= " - " & CType(caller, Object).text
+        frm.Text &= " - " & caller.text
         frm.caller = caller
         ' The dialog edits a copy, so closing without saving leaves the caller's table as it was.
         frm.Expensescoldatatable = Expensescoldatatable.Copy         'Make a copy - This piece holds all the recs we're working with

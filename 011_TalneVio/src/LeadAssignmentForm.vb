@@ -429,28 +429,28 @@ Public Class LeadAssignmentForm
         End If
 
         'add search by city and state join with address book
-        If CStr(LeadStates) <> "" Or CStr(LeadCities) <> "" Then
+        If LeadStates <> "" Or LeadCities <> "" Then
             ' The location join is only added when filtering by city or state, so leads without a
             ' location row are only excluded then.
             sql = sql & " INNER JOIN tblABookLocation ABL ON AB.ABookUniqueCode=ABL.ABookUniqueCode_FK"
 
-            If CStr(LeadStates) <> "" Then
+            If LeadStates <> "" Then
                 ' Quotes are doubled first, then each comma becomes a quote-comma-quote. For
                 ' example, TX,OK becomes IN('TX','OK').
-                myAddedWhere = myAddedWhere & " AND ABL.ABookLocationState IN('" & Replace(Replace(CStr(LeadStates), "'", "''"), ",", "','") & "')"
+                myAddedWhere = myAddedWhere & " AND ABL.ABookLocationState IN('" & Replace(Replace(LeadStates, "'", "''"), ",", "','") & "')"
             End If
-            If CStr(LeadCities) <> "" Then
-                myAddedWhere = myAddedWhere & " AND ABL.ABookLocationCity IN('" & Replace(Replace(CStr(LeadCities), "'", "''"), ",", "','") & "')"
+            If LeadCities <> "" Then
+                myAddedWhere = myAddedWhere & " AND ABL.ABookLocationCity IN('" & Replace(Replace(LeadCities, "'", "''"), ",", "','") & "')"
             End If
         End If
 
-        If CStr(LeadResponseStatusUCs) <> "" Then
+        If LeadResponseStatusUCs <> "" Then
             ' Choosing the -1 "NO RESPONSE STATUS" entry from cmdStatus_Click also matches leads
             ' whose response status is null or empty, along with any other chosen statuses.
-            If InStr(CStr(LeadResponseStatusUCs), "-1") > 0 Then
-                myAddedWhere = myAddedWhere & " AND (isnull(LeadResponseStatusUC_FK, '') = '' OR LeadResponseStatusUC_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & Replace(CStr(LeadResponseStatusUCs), "'", "''") & "', ','))) "
+            If InStr(LeadResponseStatusUCs, "-1") > 0 Then
+                myAddedWhere = myAddedWhere & " AND (isnull(LeadResponseStatusUC_FK, '') = '' OR LeadResponseStatusUC_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & Replace(LeadResponseStatusUCs, "'", "''") & "', ','))) "
             Else
-                myAddedWhere = myAddedWhere & " AND LeadResponseStatusUC_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & Replace(CStr(LeadResponseStatusUCs), "'", "''") & "', ',')) "
+                myAddedWhere = myAddedWhere & " AND LeadResponseStatusUC_FK IN (SELECT Token FROM dbo.uft_GLB_Str2Tbl('" & Replace(LeadResponseStatusUCs, "'", "''") & "', ',')) "
             End If
         End If
 

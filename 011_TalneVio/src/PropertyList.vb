@@ -321,7 +321,7 @@ Public Class PropertyList
             MsgBoxes.StandardInformation("This property has no transaction to import into.")
             Exit Sub
         End If
-        contactucs.Add(CLng(ContactUC))
+        contactucs.Add(ContactUC)
         For i As Integer = 0 To deals.Count - 1
             TransactionForm.ImportContactsToDeal(CLng(Val(deals(i).DealUC & "")), contactucs)
         Next

@@ -436,7 +436,7 @@ Public Class RentRollForm
         Dim tempvalue As String
 
         If e.Column.Key = "Unit No" Then
-            tempvalue = CStr(e.Value & "")
+            tempvalue = e.Value & ""
             ' The current row number is passed so the row does not match itself.
             If Global.TalneVio.Global.Functions.GridEx.FindInGridex(gexRentRoll, "Unit No", tempvalue, Global.TalneVio.Global.Functions.GridEx.GetSelectedCellRowNum(gexRentRoll), False, False) Then
                 Global.TalneVio.Global.MsgBoxes.DuplicateInfo("The Unit No '" & tempvalue & "' already exists in the rent roll!  Please correct!")
@@ -444,7 +444,7 @@ Public Class RentRollForm
                 e.Cancel = True
             End If
         ElseIf e.Column.Key = "Start Date" Then
-            firstdate = CStr(e.Value & "")
+            firstdate = e.Value & ""
             lastdate = Global.TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexRentRoll, "End Date", True, True)
             If IsDate(firstdate) And IsDate(lastdate) Then
                 ' Equal start and end dates are accepted.
@@ -457,7 +457,7 @@ Public Class RentRollForm
             End If
         ElseIf e.Column.Key = "End Date" Then
             firstdate = Global.TalneVio.Global.Functions.GridEx.GetSelectedCellValue(gexRentRoll, "Start Date", True, True)
-            lastdate = CStr(e.Value & "")
+            lastdate = e.Value & ""
             If IsDate(firstdate) And IsDate(lastdate) Then
                 If CDate(firstdate) > CDate(lastdate) Then
                     Global.TalneVio.Global.MsgBoxes.InvalidInfo("The 'End Date'", "after the 'Start Date'!  Please correct!")

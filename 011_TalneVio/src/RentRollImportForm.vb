@@ -280,9 +280,9 @@ Partial Public Class RentRollImportForm
                 ' Row 0 holds the headers. A blank header becomes the bracketed GetExcelColNum(i +
                 ' 1) value, where i is zero-based. Because DataTable column names must be unique,
                 ' a repeat gets a suffix: headers "Rent", "Rent" become "Rent" and "Rent (2)".
-                Dim origname As String = CStr(IIf(CStr(tempdt.Rows(0).Item(i) & "") = "", _
+                Dim origname As String = CStr(IIf(tempdt.Rows(0).Item(i) & "" = "", _
                                                  "[" & objExcel.GetExcelColNum(i + 1) & "]", _
-                                                 CStr(tempdt.Rows(0).Item(i) & "")))
+                                                 tempdt.Rows(0).Item(i) & ""))
                 For j = 1 To Integer.MaxValue
                     If SetColName(tempdt, i, origname & IIf(j = 1, "", " (" & CStr(j) & ")")) Then
                         Exit For

@@ -302,9 +302,9 @@ Public Class ScheduleView
                 recurringexceptioncreated = False
             Else
                 objAppointment = objBusinessLogic.GetAppointment(e.Appointment.GetValue("AppointmentsUC"), FenriLio.PublicVariables.CurrentUserID)
-                objAppointment.StartDateTime = CDate(e.Appointment.StartTime)
-                objAppointment.EndDateTime = CDate(e.Appointment.EndTime)
-                objAppointment.Subject = CStr(e.Appointment.Text)
+                objAppointment.StartDateTime = e.Appointment.StartTime
+                objAppointment.EndDateTime = e.Appointment.EndTime
+                objAppointment.Subject = e.Appointment.Text
                 ' A disabled reminder clears both reminder kinds, but an enabled one leaves the
                 ' stored flags as they were.
                 If e.Appointment.Reminder.Enabled = False Then

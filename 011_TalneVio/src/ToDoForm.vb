@@ -378,8 +378,8 @@ Public Class ToDoForm
                 mHasChanged = False
                 ' Throws if no priority is selected; the Catch below reports it.
                 ToDoObject.PriorityUC = CInt(cboPriorities.SelectedItem.Value)
-                ToDoObject.Subject = CType(txtSubject.Text, String)
-                ToDoObject.Notes = CType(txtNotes.Text, String)
+                ToDoObject.Subject = txtSubject.Text
+                ToDoObject.Notes = txtNotes.Text
                 ToDoObject.Completed = chkCompleted.Checked
                 ' CompletedDate is written only when the item is completed; otherwise the value
                 ' loaded with the item is kept.

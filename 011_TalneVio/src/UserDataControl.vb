@@ -52,7 +52,7 @@ Public Class UserDataControl
             End If
             txtLastLoginDate.Text = myUser.LastLoginDate & ""
 
-            chkActiveUser.Checked = CStr(myUser.Active & "")
+            chkActiveUser.Checked = myUser.Active & ""
             txtEmailUserName.Text = myUser.EmailUserName & ""
             txtEmailPassword.Text = myUser.EmailPassword & ""
             txtConfirmEmailPassword.Text = myUser.EmailPassword & ""

@@ -57,8 +57,8 @@ Public Class frmEmailProgress
         ' Without a template, the subject and message are read once and reused for every
         ' recipient.
         If EmailingFromTemplate = False Then
-            strSubject = CStr(f.txtSubject.Text & "")
-            strMessage = CStr(f.txtMessage.Text & "")
+            strSubject = f.txtSubject.Text & ""
+            strMessage = f.txtMessage.Text & ""
         End If
 
         ToEmailAddresses = Split(f.txtEmailAddressTo.Text, ";")

@@ -692,7 +692,7 @@ Partial Public Class TransBidDetailsControl
 
         mNote.NoteUC = CType(NoteUC, String)
         ' Starts from the note stored under NoteUC, then sets the text, record key and table.
-        mNote = mNoteObj.GetNote(CType(NoteUC, Long))
+        mNote = mNoteObj.GetNote(NoteUC)
         mNote.Note = txtNotes.Text
         mNote.NoteRecordUC_FK = mUniqueCode
         mNote.NoteTableUC_FK = FenriLio.Enums.eTables.eBidTable

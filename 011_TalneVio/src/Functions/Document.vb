@@ -593,7 +593,7 @@ cancelexcelsave:
                                     cD.DocTemplateDescription & "'!" & vbNewLine & "In order to be able to create it again, please delete the one you have currently first.", "TalneVio")
                                 Exit Function
                             ElseIf Misc.GetBooleanFromString(cD.DocTemplateCreateWarnIfAlreadyOneCopy) = True Then
-                                answer = MsgBoxes.StandardQuestion("You already created " & IIf(totalnumcopiesoftemplate = 1, "a copy", CStr(CStr(totalnumcopiesoftemplate) & " copies")) & " of '" & cD.DocTemplateDescription & "'." & vbNewLine & _
+                                answer = MsgBoxes.StandardQuestion("You already created " & IIf(totalnumcopiesoftemplate = 1, "a copy", CStr(totalnumcopiesoftemplate) & " copies") & " of '" & cD.DocTemplateDescription & "'." & vbNewLine & _
                                     "Are you sure you want to create another copy?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "TalneVio")
                                 ' Both No and Cancel stop creation, and the function returns
                                 ' False.
