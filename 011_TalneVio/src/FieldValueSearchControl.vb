@@ -50,7 +50,6 @@ Public Class FieldValueSearchControl
 
     Public Function GetFieldListDataTable(ByVal tableuc As Long) As DataTable
         Dim sql As String
-        Dim datatable As DataTable
         Dim cafbl As New SRBLCustomAttributeField
         'get the sql from the business layer
         sql = cafbl.GetCustomAttributeFieldsForUserSQL("CustomAttributeFieldUC AS Value, CustomAttributeFieldName AS Display", _
@@ -59,9 +58,7 @@ Public Class FieldValueSearchControl
                                                        "CustomAttributeTableUC_FK=" & tableuc)
 
         'get the table
-        datatable = [Global].Functions.Data.GetDataTable(sql, False)
-
-        Return datatable
+        Return [Global].Functions.Data.GetDataTable(sql, False)
     End Function
 
     Private Sub FieldContextMenu_CommandClick(ByVal sender As Object, ByVal e As CommandEventArgs)

@@ -45,9 +45,7 @@ Public Class ScheduleView
         frmPrintPreview.Show(printDocument, ownerForm, False)
     End Sub
     Public Overrides Function GetPrintDoc() As System.Drawing.Printing.PrintDocument
-        Dim ReturnPrintDoc As System.Drawing.Printing.PrintDocument
-        ReturnPrintDoc = printDocument
-        Return ReturnPrintDoc
+        Return printDocument
     End Function
 
     Public Overrides ReadOnly Property CurrentItem() As Object

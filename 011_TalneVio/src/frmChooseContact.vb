@@ -536,7 +536,6 @@ Public Class frmChooseContact
     ''' must not contain its own ORDER BY.
     ''' </summary>
     Private Function CreateFullDataSet(ByVal sql As String, ByVal filter As String) As DataTable
-        Dim ds As DataTable = New DataTable
         CurrentFilter = filter
 
         If filter <> "" Then
@@ -545,9 +544,7 @@ Public Class frmChooseContact
 
         sql = sql & " ORDER BY tblAddressBook.ABookFileAs"
 
-        ds = Functions.Data.GetDataTable(sql, False)
-
-        Return ds
+        Return Functions.Data.GetDataTable(sql, False)
     End Function
 
     Private Sub frmChooseContact_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress

@@ -414,7 +414,6 @@ Public Class frmReportViewer
     Public Function loadPropFactSheet(ByVal pReportCriteria As ZallaLix.clsReportCriteria, ByVal f As frmReportWizard) As Boolean
         Dim myReport As New ReportDocument
         Dim dsLogo As New DataSet
-        Dim ds3 As New DataSet
         Dim ds As New DataSet
         Dim sr As New SRBLReports()
         result = False

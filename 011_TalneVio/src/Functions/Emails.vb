@@ -222,8 +222,7 @@ Public Class Emails
     Public Shared Function SendEmail(ByVal message As String, ByVal addresses As String, ByVal subject As String, ByVal fromaddress As String, Optional ByVal fromname As String = "", Optional ByVal attachments As String = "", Optional ByVal CC As String = "", Optional ByVal ReplyTo As String = "", Optional ByVal EmailHost As String = "", Optional ByVal EmailPort As Integer = 25, Optional ByVal authUserName As String = "", Optional ByVal authPassword As String = "", Optional ByVal ntlm As Boolean = False) As String
         Dim mSend As New EllaVik.EllaVik
 
-        Dim mReply As String = mSend.SendEmail(message, addresses, subject, fromaddress, fromname, attachments, CC, "", ReplyTo, EmailHost, EmailPort, authUserName, authPassword, ntlm, True)
-        Return mReply
+        Return mSend.SendEmail(message, addresses, subject, fromaddress, fromname, attachments, CC, "", ReplyTo, EmailHost, EmailPort, authUserName, authPassword, ntlm, True)
     End Function
 
     ''' <summary>

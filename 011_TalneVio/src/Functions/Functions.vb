@@ -125,8 +125,7 @@ Public Class DataFormat
 
     ' function only used when putting data into database
     Public Shared Function SqlFormatBooleanValue(ByVal str As String) As String
-        Dim v As String = IIf(str = "", "0", str)
-        Return v
+        Return IIf(str = "", "0", str)
     End Function
 
     Public Shared Function GetOnlyNumbersAndDecimal(ByVal str As String) As String
@@ -345,9 +344,7 @@ Public Class Data
         End Try
     End Function
     Public Shared Function CompileConnectionString(ByVal servername As String, ByVal dbname As String, ByVal loginname As String, ByVal password As String) As String
-        Dim str As String
-        str = "Data Source=" & servername & ";" & "Database=" & dbname & ";" & "User ID=" & loginname & ";" & "Password=" & password & ";"
-        Return str
+        Return "Data Source=" & servername & ";" & "Database=" & dbname & ";" & "User ID=" & loginname & ";" & "Password=" & password & ";"
     End Function
 
     Public Shared Sub CheckAllInDataTable(ByRef dt As DataTable, ByVal columnname As String)

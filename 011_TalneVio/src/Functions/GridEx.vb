@@ -153,10 +153,8 @@ Public Class GridEx
 
     Public Shared Function FillGridExDropdown(ByRef gridex As Janus.Windows.GridEX.GridEX, ByVal sql As String, ByVal columnname As String, Optional ByVal ShowHeaders As Boolean = True, Optional ByVal ClearHeadersIfEOF As Boolean = True, Optional ByVal ClearItemsIfEOF As Boolean = True, Optional ByVal DisplayVisible As Boolean = False) As Janus.Windows.GridEX.GridEXDropDown
 
-        Dim dd As Janus.Windows.GridEX.GridEXDropDown
         ' Runs the query and hands the table to the DataTable overload, which does all the setup.
-        dd = TalneVio.Global.Functions.GridEx.FillGridExDropdown(gridex, Data.GetDataTable(sql, False), columnname, ShowHeaders, ClearHeadersIfEOF, ClearItemsIfEOF, DisplayVisible)
-        Return dd
+        Return TalneVio.Global.Functions.GridEx.FillGridExDropdown(gridex, Data.GetDataTable(sql, False), columnname, ShowHeaders, ClearHeadersIfEOF, ClearItemsIfEOF, DisplayVisible)
     End Function
 
     Public Shared Function FindInGridex(ByRef gex As Janus.Windows.GridEX.GridEX, ByVal columnname As String, ByVal value As String, _
