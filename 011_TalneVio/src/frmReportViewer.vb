@@ -152,12 +152,12 @@ Public Class frmReportViewer
         ' I have used string concatenation between Synch and latest version.  Need to change here AND 
         ' in saved procedure.  Then modify getCriteriaText so it checks the correct array in FenriLio/PublicVariables.
         ' Mar 11, 2009
-        If myReportCriteria.ReportName = 2 Then
+        If myReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsLong Then
             myReportNameEnum = eReportNames.eLongContact
             ReportName = "LongContact"
             myReport.Load(ReportPath & "\rptContactsLong.rpt")
             lblReportName.Text = "Detailed Contacts Report"
-        ElseIf myReportCriteria.ReportName = 3 Then
+        ElseIf myReportCriteria.ReportName = clsReportCriteria.eReportNames.eContactsShort Then
             myReportNameEnum = eReportNames.eShortContact
             ReportName = "ShortContact"
             myReport.Load(ReportPath & "\rptContactsShort.rpt")
@@ -567,24 +567,24 @@ Public Class frmReportViewer
         ' I have used string concatenation between Synch and latest version.  Need to change here AND 
         ' in saved procedure.  Then modify getCriteriaText so it checks the correct array in FenriLio/PublicVariables.
         ' Mar 11, 2009
-        If Me.myReportCriteria.ReportName = 5 Then
+        If Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.eFullCalc Then
             ReportName = "Calculator"
             Me.lblReportName.Text = "Calculations"
             myReport.Load(ReportPath & "\rptPropertyCalcSnapshot.rpt")
 
-        ElseIf Me.myReportCriteria.ReportName = 6 Then
+        ElseIf Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.eNOICalc Then
             ReportName = "Calculator"
             lblReportName.Text = "NOI Calculations"
             myReport.Load(ReportPath & "\rptPropertyCalcSnapshot2.rpt")
-        ElseIf Me.myReportCriteria.ReportName = 7 Then
+        ElseIf Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.eValueCalc Then
             ReportName = "Calculator"
             lblReportName.Text = "Value and Loan Calculations"
             myReport.Load(ReportPath & "\rptPropertyCalcSnapshot3.rpt")
-        ElseIf Me.myReportCriteria.ReportName = 8 Then
+        ElseIf Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.eCashCalc Then
             ReportName = "Calculator"
             lblReportName.Text = "Cash on Cash Calculations"
             myReport.Load(ReportPath & "\rptPropertyCalcSnapshot4.rpt")
-        ElseIf Me.myReportCriteria.ReportName = 13 Then
+        ElseIf Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.eResidentialCalculator Then
             ' Residential Calculator
             ReportName = "Calculator"
             lblReportName.Text = "Calculations"
@@ -637,12 +637,12 @@ Public Class frmReportViewer
         ' I have used string concatenation between Synch and latest version.  Need to change here AND 
         ' in saved procedure.  Then modify getCriteriaText so it checks the correct array in FenriLio/PublicVariables.
         ' Mar 11, 2009
-        If Me.myReportCriteria.ReportName = 10 Then
+        If Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyShort Then
             myReportNameEnum = eReportNames.eShortProperty
             ReportName = "PropertyShort"
             myReport.Load(ReportPath & "\rptPropertyShort.rpt")
             lblReportName.Text = "Short Property List Report"
-        ElseIf Me.myReportCriteria.ReportName = 9 Then
+        ElseIf Me.myReportCriteria.ReportName = clsReportCriteria.eReportNames.ePropertyLong Then
             myReportNameEnum = eReportNames.eLongProperty
             ReportName = "LongProperty"
             myReport.Load(ReportPath & "\rptPropertyLong.rpt")
@@ -1055,7 +1055,7 @@ Public Class frmReportViewer
             ' Only the ReportName values in these Cases load any data. Any other value leaves dr
             ' as an empty DataSet with no tables, and reading its first table name after End
             ' Select then throws.
-            Case 10
+            Case clsReportCriteria.eReportNames.ePropertyShort
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                              AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                              CanViewPrivateProperties, _
@@ -1064,7 +1064,7 @@ Public Class frmReportViewer
                                                              True, _
                                                              True)
 
-            Case 9
+            Case clsReportCriteria.eReportNames.ePropertyLong
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _
@@ -1072,7 +1072,7 @@ Public Class frmReportViewer
                                                             True, _
                                                             True, _
                                                             True)
-            Case 12
+            Case clsReportCriteria.eReportNames.eResidentialPropertyShort
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _
@@ -1080,7 +1080,7 @@ Public Class frmReportViewer
                                                             True, _
                                                             True, _
                                                             True)
-            Case 11
+            Case clsReportCriteria.eReportNames.eResidentialPropertyLong
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _
@@ -1088,10 +1088,10 @@ Public Class frmReportViewer
                                                             True, _
                                                             True, _
                                                             True)
-            Case 2
+            Case clsReportCriteria.eReportNames.eContactsLong
                 canView = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eViewContactsOfOthers)
                 dr = sr.loadGeneralDataset(pReportCriteria, "", False, PublicVariables.IdsForAllContactsLists, True, True, True, True, canView)
-            Case 3
+            Case clsReportCriteria.eReportNames.eContactsShort
                 ' use an asssign if then to separate out the 2 different methods here
                 ' security rights distinguish between short and long but it
                 ' applies to both here  Jan 5, 2009
@@ -1099,7 +1099,7 @@ Public Class frmReportViewer
                 ' 12/16/08 Added MCI UC variable to pass to the method here.  private real to do the diff.
                 dr = sr.loadGeneralDataset(pReportCriteria, "", False, PublicVariables.IdsForAllContactsLists, True, True, True, True, canView)
 
-            Case 4
+            Case clsReportCriteria.eReportNames.eContactInfo
                 ' 12/16/08 Added MCI UC variable to pass to the method here.  private real to do the diff
                 ' pass the selected id
                 dr = sr.loadGeneralDataset(pReportCriteria, "", False, "", True, True, True, True, True)
@@ -1139,7 +1139,7 @@ Public Class frmReportViewer
                     End If
                 End If
                 ds.Merge(dsLogo)
-            Case 14
+            Case clsReportCriteria.eReportNames.eSalespersonSummary
                 Dim canEditDeal As Boolean
                 Dim canDeleteDeal As Boolean
                 canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
@@ -1151,7 +1151,7 @@ Public Class frmReportViewer
                                                             canEditDeal, _
                                                             canDeleteDeal, _
                                                             True)
-            Case 17
+            Case clsReportCriteria.eReportNames.eStatusSummary
                 Dim canEditDeal As Boolean
                 Dim canDeleteDeal As Boolean
                 canEditDeal = m_brSecurity.HasSecurityRight(ZallaLix.clsSYSATRAGlobal.dsSecurityRights, eSecurityRight.eEditDealsOfOthers)
@@ -1163,7 +1163,7 @@ Public Class frmReportViewer
                                                             canEditDeal, _
                                                             canDeleteDeal, _
                                                             True)
-            Case 16
+            Case clsReportCriteria.eReportNames.eAcquisitionPipeline
                 dr = sr.loadGeneralDataset(pReportCriteria, PublicVariables.UcsForAllPropsDealsLists, _
                                                             AppSettings.PropertiesAllMy <> 0, PublicVariables.IdsForAllContactsLists, _
                                                             CanViewPrivateProperties, _
@@ -1181,7 +1181,7 @@ Public Class frmReportViewer
         ' the report, and you tried to populate both acitivity and followup at the same time the merge would give a fkey error. Currently the theory is that this is because
         ' there are keys in both the parent and child that are the same between both, causing the trouble.
         ' so removed the constraints on the activities and followups to both calendar and each other.  we'll just have to live with the unbacked up data.  Nov 13, 2009.
-        If pReportCriteria.ReportName <> 4 Then
+        If pReportCriteria.ReportName <> clsReportCriteria.eReportNames.eContactInfo Then
             ' Report 4 was already merged inside its Case, together with the logo, so merging dr
             ' again here would add its rows a second time.
             ds.Merge(dr)
