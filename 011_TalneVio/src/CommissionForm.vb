@@ -1516,10 +1516,10 @@ Public Class CommissionForm
 
                 'Variables which have a one-to-one relationship with gridex
                 If gx.Name = "gxThirdPartySplits" Then
-                    tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 1
+                    tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = Global.FenriLio.Enums.eCommissionBreakdownTypes.eCobroker
                     tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eOffTheTop
                 ElseIf gx.Name = "gxInternalSplits" Then
-                    tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 2
+                    tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = Global.FenriLio.Enums.eCommissionBreakdownTypes.eInternalBroker
                     tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eAfterThirdParty
                 End If
 
@@ -1550,10 +1550,10 @@ Public Class CommissionForm
             ' the selected cells and appended as one more detail.
             tempdetailobj = New ZallaLix.clsCommissionDetails
             If gx.Name = "gxThirdPartySplits" Then
-                tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 1
+                tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = Global.FenriLio.Enums.eCommissionBreakdownTypes.eCobroker
                 tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eOffTheTop
             ElseIf gx.Name = "gxInternalSplits" Then
-                tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = 2
+                tempdetailobj.CommissionDetailsCommissionBreakDownTypeUC_FK = Global.FenriLio.Enums.eCommissionBreakdownTypes.eInternalBroker
                 tempdetailobj.CommissionDetailsCommissionPercentTypeUC_FK = Global.FenriLio.Enums.eCommissionPercentTypes.eAfterThirdParty
             End If
 

@@ -64,11 +64,11 @@ Public Class ReplacementReservesForm
     Private Sub FillPropertyFinancialObject()
         'TI
         If optTIWholeDollars.Checked = True Then
-            propfin.PropertyFinancialsTITypeSelected = CStr(1)
+            propfin.PropertyFinancialsTITypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eWholeDollars)
         ElseIf optTIDollarsPerSqFt.Checked = True Then
-            propfin.PropertyFinancialsTITypeSelected = CStr(2)
+            propfin.PropertyFinancialsTITypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerSqFt)
         ElseIf optTIDollarsPerUnit.Checked = True Then
-            propfin.PropertyFinancialsTITypeSelected = CStr(3)
+            propfin.PropertyFinancialsTITypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerUnit)
         End If
 
         propfin.PropertyFinancialsTIDollars = txtTIWholeDollars.Value
@@ -79,11 +79,11 @@ Public Class ReplacementReservesForm
 
         'LC
         If optLCWholeDollars.Checked = True Then
-            propfin.PropertyFinancialsLCTypeSelected = CStr(1)
+            propfin.PropertyFinancialsLCTypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eWholeDollars)
         ElseIf optLCDollarsPerSqFt.Checked = True Then
-            propfin.PropertyFinancialsLCTypeSelected = CStr(2)
+            propfin.PropertyFinancialsLCTypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerSqFt)
         ElseIf optLCDollarsPerUnit.Checked = True Then
-            propfin.PropertyFinancialsLCTypeSelected = CStr(3)
+            propfin.PropertyFinancialsLCTypeSelected = CStr(FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerUnit)
         End If
 
         propfin.PropertyFinancialsLCDollars = txtLCWholeDollars.Value
@@ -107,11 +107,11 @@ Public Class ReplacementReservesForm
     Private Function FillPropertyFinancialForm()
         'LC
         Select Case Val(propfin.PropertyFinancialsLCTypeSelected)
-            Case 1
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eWholeDollars
                 optLCWholeDollars.Checked = True
-            Case 2
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerSqFt
                 optLCDollarsPerSqFt.Checked = True
-            Case 3
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerUnit
                 optLCDollarsPerUnit.Checked = True
             Case Else
                 If Val(propfin.PropertyFinancialsLCDollars) Then
@@ -161,11 +161,11 @@ Public Class ReplacementReservesForm
 
         'TI
         Select Case Val(propfin.PropertyFinancialsTITypeSelected)
-            Case 1
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eWholeDollars
                 optTIWholeDollars.Checked = True
-            Case 2
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerSqFt
                 optTIDollarsPerSqFt.Checked = True
-            Case 3
+            Case FenriLio.Enums.eReplacementReserveTypeSelected.eDollarsPerUnit
                 optTIDollarsPerUnit.Checked = True
             Case Else
                 If Val(propfin.PropertyFinancialsTIDollars) Then

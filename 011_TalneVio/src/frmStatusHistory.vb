@@ -80,11 +80,11 @@ Public Class frmStatusHistory
         ' ordered by StatusOrder.
         If (dealType >= 1 And dealType <= 3) Then
             Select Case dealType
-                Case 1
+                Case FenriLio.Enums.eDealTypes.eFinancingDeal
                     strDropdownSQL = "SELECT StatusUC AS Value, StatusCode AS Display, StatusCode AS Code, StatusDescription AS Description FROM tblStatus WHERE StatusType = 'FinancingDeal' ORDER BY StatusOrder"
-                Case 2
+                Case FenriLio.Enums.eDealTypes.eBrokerageDeal
                     strDropdownSQL = "SELECT StatusUC AS Value, StatusCode AS Display, StatusCode AS Code, StatusDescription AS Description FROM tblStatus WHERE StatusType = 'BrokerageDeal' ORDER BY StatusOrder"
-                Case 3
+                Case FenriLio.Enums.eDealTypes.eLeasingDeal
                     strDropdownSQL = "SELECT StatusUC AS Value, StatusCode AS Display, StatusCode AS Code, StatusDescription AS Description FROM tblStatus WHERE StatusType = 'LeasingDeal' ORDER BY StatusOrder"
             End Select
         End If
