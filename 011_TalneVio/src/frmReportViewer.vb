@@ -87,7 +87,7 @@ Public Class frmReportViewer
         ' however, we cannot just add a new row to it in this form.  That doesn't translate itself through to the report.  So the procedure is this:
         ' get a second blank dataset with the logo stuff in it.  then merge this blank one with the one already populated.  then add the logo UC to the 1st row 
         ' so the report has something to show up.
-        i = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 2)
+        i = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eFax)
         ' Merge matches tables by name, so renaming the logo table to FaxCoverSheet puts its row
         ' into the cover sheet table rather than into a new table.
         i.Tables(0).TableName = "FaxCoverSheet"
@@ -502,7 +502,7 @@ Public Class frmReportViewer
 
             ' The snapshot passes the property's UC here, where the calculation styles below pass
             ' 1.
-            dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+            dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eReport)
             dsLogo.Tables(0).TableName = "vw_Crystal_PropertyData"
             If dsLogo Is Nothing Then
                 ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsImages2 dataset is Nothing before second merge with financials. "
@@ -523,7 +523,7 @@ Public Class frmReportViewer
         End If
         If Me.myReportCriteria.reportStyle = "Calculations" Or Me.myReportCriteria.reportStyle = "Residential Calculator" Then
 
-            ds = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+            ds = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 1, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eReport)
             ds.Tables(0).TableName = "vw_Crystal_PropertyData"
             ' Row 0 of the financial data gets PropertyUC 1 before the logo is merged.
             ' PropertyFinancialDS must already hold a row, or this throws.
@@ -593,7 +593,7 @@ Public Class frmReportViewer
 
         ' need to merge with the logo dataset
 
-        ds = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+        ds = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 1, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eReport)
         ds.Tables(0).TableName = "vw_Crystal_PropertyData"
         ' As in loadPropFactSheet, row 0 must exist; it is given PropertyUC 1 before the logo is
         ' merged.
@@ -799,7 +799,7 @@ Public Class frmReportViewer
                 ZallaLix.clsSYSATRAGlobal.strReportsError &= " The dsRptImage dataset is empty - no rows after merge 1. "
             End If
         End If
-        dp = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+        dp = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 1, pReportCriteria.IndividualReportUC, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eReport)
         ' Renamed so that the logo row merges into Crystal_PropertyData_Residential.
         dp.Tables(0).TableName = "Crystal_PropertyData_Residential"
         ' ds.Tables(0) must hold a row by this point, or this throws.
@@ -1126,7 +1126,7 @@ Public Class frmReportViewer
                 dr.AcceptChanges()
                 ds.Merge(dr)
                 ' This is an uderstandable way of doing this type of transaction. 
-                dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", 13, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, 1)
+                dsLogo = sr.loadLogo(PublicVariables.locations.Documents & "\", eTables.eLogosTable, 2, 1, ZallaLix.Global.PublicVariables.AdminSettings.CompanySettings.LogoOnReports, eDocumentUseType.eReport)
                 ' DataSet.Merge matches tables by name, so the logo table is renamed to the
                 ' contact table's name; its row then lands in that table instead of being added as
                 ' a new table.
