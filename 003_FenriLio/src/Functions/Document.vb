@@ -212,15 +212,13 @@ Public Class Document
         'Get document name without extension based upon the path.
         Dim dl As Integer
         Dim dl2 As Integer
-        Dim nm As String
 
         dl = Math.Max(InStrRev(path, "\"), InStrRev(path, System.IO.Path.DirectorySeparatorChar))
         dl2 = InStrRev(path, ".")
         ' With no dot in the file name, the name runs to the end of the string. Example: "C:\a\b.txt" gives dl = 5
         ' and dl2 = 7, so Mid(path, 6, 1) = "b".
         If dl2 = 0 Or dl2 < dl Then dl2 = Len(path) + 1
-        nm = Mid(path, dl + 1, dl2 - (dl + 1))
-        Return nm
+        Return Mid(path, dl + 1, dl2 - (dl + 1))
     End Function
 End Class
 End Namespace

@@ -69,9 +69,7 @@ Public Class SQLFormat
     ''' Doubles each quote so the value can sit inside a single-quoted SQL literal.
     ''' </summary>
     Shared Function Apostrophe(ByVal str As String) As String
-        Dim str1 As String
-        str1 = Replace(str, "'", "''")
-        Apostrophe = str1
+        Apostrophe = Replace(str, "'", "''")
     End Function
     Shared Function CommaSeparateCorrect(ByVal str As String)
         str = Trim(str)
