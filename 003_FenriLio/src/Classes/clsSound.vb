@@ -70,7 +70,7 @@ Namespace Classes
 			ReDim WavFile(mystream.Length)
 
 			' read the wav file from the assembly into a byte array
-			mystream.Read(WavFile, 0, Int(CInt(mystream.Length)))
+			mystream.Read(WavFile, 0, CInt(mystream.Length))
 		End Sub
 
 	End Class
