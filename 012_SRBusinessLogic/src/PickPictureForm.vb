@@ -21,7 +21,7 @@ Public Class PickPictureForm
 
 		If isCompanyLogo = True Then
 			If picname <> "" Then
-				dt = SRBusinessLogic.[Global].Functions.Misc.GetDataTable("SELECT DocumentPath AS HiddenDocumentPath, DocumentIsLinkToComputer AS HiddenDocumentIsLinkToComputer, DocumentLocationChosenByUser AS HiddenDocumentLocationChosenByUser FROM tblDocuments WHERE DocumentUseType_FK=3 AND DocumentTableUC_FK= " & CStr(13) & " AND DocumentRecordUC_FK=0 AND DocumentDeleted=0 AND DocumentDescription='" & FenriLio.Functions.SQLFormat.Apostrophe(picname) & "'")
+				dt = SRBusinessLogic.[Global].Functions.Misc.GetDataTable("SELECT DocumentPath AS HiddenDocumentPath, DocumentIsLinkToComputer AS HiddenDocumentIsLinkToComputer, DocumentLocationChosenByUser AS HiddenDocumentLocationChosenByUser FROM tblDocuments WHERE DocumentUseType_FK=3 AND DocumentTableUC_FK= " & CStr(FenriLio.Enums.eTables.eLogosTable) & " AND DocumentRecordUC_FK=0 AND DocumentDeleted=0 AND DocumentDescription='" & FenriLio.Functions.SQLFormat.Apostrophe(picname) & "'")
 				' When no logo has that description, the code falls through to the full logo list.
 				If dt.Rows.Count > 0 Then
 					documentPath = CStr(dt.Rows(0)("HiddenDocumentPath"))
@@ -33,8 +33,8 @@ Public Class PickPictureForm
 					Return documentPath
 				End If
 			End If
-			sqlstr = "SELECT DocumentUC AS Hidden, DocumentIsLinkToComputer as HiddenDocumentIsLinkToComputer, DocumentLocationChosenByUser AS HiddenDocumentLocationChosenByUser, DocumentPath as HiddenDocumentPath, DocumentDescription AS Description, DocumentDateTimeEntered AS [Date Created], DocumentWhoEnteredUserLogin_FK AS [Created By] FROM tblDocuments WHERE DocumentUseType_FK=3 AND DocumentTableUC_FK= " & CStr(13) & " AND DocumentRecordUC_FK=0 AND DocumentDeleted=0"
-		ElseIf tableuc = 2 Then
+			sqlstr = "SELECT DocumentUC AS Hidden, DocumentIsLinkToComputer as HiddenDocumentIsLinkToComputer, DocumentLocationChosenByUser AS HiddenDocumentLocationChosenByUser, DocumentPath as HiddenDocumentPath, DocumentDescription AS Description, DocumentDateTimeEntered AS [Date Created], DocumentWhoEnteredUserLogin_FK AS [Created By] FROM tblDocuments WHERE DocumentUseType_FK=3 AND DocumentTableUC_FK= " & CStr(FenriLio.Enums.eTables.eLogosTable) & " AND DocumentRecordUC_FK=0 AND DocumentDeleted=0"
+		ElseIf tableuc = FenriLio.Enums.eTables.ePropertyTable Then
             ' Lists photos attached to the property itself and photos attached to its non-deleted
             ' deals. The LEFT JOIN with ISNULL keeps property rows that have no deal.
             sqlstr = "SELECT distinct DocumentUC AS Hidden, DocumentIsLinkToComputer as HiddenDocumentIsLinkToComputer, " & _
@@ -44,8 +44,8 @@ Public Class PickPictureForm
 " dbo.udf_GetDocumentRelation(Doc.DocumentRecordUC_FK, Doc.DocumentTableUC_FK) AS [Related To] " & _
 " FROM tblDocuments as Doc " & _
 " LEFT JOIN  tblDeal On Doc.DocumentRecordUC_FK = dealuc AND Doc.DocumentTableUC_FK=3 " & _
- " WHERE ((DocumentTableUC_FK= " & CStr(2) & " AND DocumentRecordUC_FK= " & recorduc & ") " & _
-" OR  (documentTableUC_FK =  " & CStr(3) & " AND tblDeal.PropertyUC_FK = " & recorduc & ")) AND DocumentType = " & CStr(2) & _
+ " WHERE ((DocumentTableUC_FK= " & CStr(FenriLio.Enums.eTables.ePropertyTable) & " AND DocumentRecordUC_FK= " & recorduc & ") " & _
+" OR  (documentTableUC_FK =  " & CStr(FenriLio.Enums.eTables.eDealTable) & " AND tblDeal.PropertyUC_FK = " & recorduc & ")) AND DocumentType = " & CStr(FenriLio.Enums.eDocumentTypes.ePhoto) & _
 " AND DocumentDeleted = 0 AND ISNULL(tblDeal.Deleted,0)=0 "
             End If
 

@@ -25,7 +25,7 @@ Partial Public Class SRBLImportExportBase
             field.CustomAttributeFieldName = fieldname
             ' New fields get data type "1". The Select Case below then decides how this first
             ' value is converted.
-            field.CustomAttributeFieldDataTypeUC_FK = CType(1, String)
+            field.CustomAttributeFieldDataTypeUC_FK = CStr(eCustomFieldDataTypes.eText)
             cattr.SaveCustomAttributeField(field)
 
         End If
