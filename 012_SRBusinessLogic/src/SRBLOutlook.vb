@@ -105,7 +105,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
                 srcontacts.Rows(cntr).Item("Export?") = True
             End If
 
-            RaiseEvent ProcessedItem(cntr + 1, contactcnt, "Loading TalneVio Contact " & CInt(cntr + 1) & " of " & CInt(contactcnt) & "...")
+            RaiseEvent ProcessedItem(cntr + 1, contactcnt, "Loading TalneVio Contact " & (cntr + 1) & " of " & contactcnt & "...")
             ' A cancelled run returns the rows checked so far, without raising FinishedProcess.
             If CancelProcess = True Then
                 Return srcontacts
@@ -209,7 +209,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
 
                 dt.Rows.Add(row)
 
-                RaiseEvent ProcessedItem(counter, contactcnt, "Loading Outlook Contact " & CInt(counter) & " of " & CInt(contactcnt) & "...")
+                RaiseEvent ProcessedItem(counter, contactcnt, "Loading Outlook Contact " & counter & " of " & contactcnt & "...")
                 If CancelProcess = True Then Exit Sub
             End If
         Next
@@ -251,7 +251,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
                     If Not myContactItem Is Nothing Then
                         ProcessItemImport(userloginname, myContactItem)
                     End If
-                    RaiseEvent ProcessedItem(counter + 1, contactcnt, "Importing Outlook Contact " & CInt(counter + 1) & " of " & CInt(contactcnt) & "...")
+                    RaiseEvent ProcessedItem(counter + 1, contactcnt, "Importing Outlook Contact " & (counter + 1) & " of " & contactcnt & "...")
                     ' A cancelled run leaves without FinishedProcess and returns False.
                     If CancelProcess = True Then Exit Function
                 Next
@@ -283,7 +283,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
             If TypeOf objOutlookItem Is Outlook.ContactItem Then
                 ProcessItemImport(userloginname, objOutlookItem)
             End If
-            RaiseEvent ProcessedItem(counter, itemcnt, "Importing Outlook Contact " & CInt(counter) & " of " & CInt(itemcnt) & " in folder '" & Folder.Name & "'...")
+            RaiseEvent ProcessedItem(counter, itemcnt, "Importing Outlook Contact " & counter & " of " & itemcnt & " in folder '" & Folder.Name & "'...")
             If CancelProcess = True Then Exit Sub
         Next
         RaiseEvent FinishedProcess()
@@ -675,7 +675,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
                 myContactItem.Save()
             End If
 
-            RaiseEvent ProcessedItem(cntr + 1, contactcnt, "Exporting TalneVio Contact " & CInt(cntr + 1) & " of " & CInt(contactcnt) & "...")
+            RaiseEvent ProcessedItem(cntr + 1, contactcnt, "Exporting TalneVio Contact " & (cntr + 1) & " of " & contactcnt & "...")
             If CancelProcess = True Then
                 Exit Function
             End If
