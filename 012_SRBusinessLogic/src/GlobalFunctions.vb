@@ -55,11 +55,7 @@ Public Module GlobalFunctions
     End Function
 
     Public Function SqlFormatBooleanValue(ByVal str As String, Optional ByVal setblanktonull As Boolean = False) As String
-        Dim strReturn As String
-
-        strReturn = IIf(str = "", IIf(setblanktonull, "NULL", "False"), str)
-
-        Return strReturn
+        Return IIf(str = "", IIf(setblanktonull, "NULL", "False"), str)
 
     End Function
 

@@ -84,8 +84,7 @@ Public Class SRBLExcelImportMap
         End Try
     End Function
     Public Function DeleteExcelImportMap(ByVal UniqueCode As Long, ByVal DontDeleteIfNamed As Boolean) As Boolean
-        Dim success As Boolean = objExcelImportMap.DeleteExcelImportMap(UniqueCode, DontDeleteIfNamed)
-        Return success
+        Return objExcelImportMap.DeleteExcelImportMap(UniqueCode, DontDeleteIfNamed)
     End Function
 #End Region
 

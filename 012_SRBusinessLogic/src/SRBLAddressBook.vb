@@ -102,11 +102,8 @@ Public Class SRBLAddressBook
     ' *********************************************************************************
     Public Function DeleteContact(ByVal ContactUC As Integer, ByVal UserID As String) As Boolean
 
-        Dim blnRetVal As Boolean
-
         Try
-            blnRetVal = objAddressBook.DeleteContact(ContactUC, UserID)
-            Return blnRetVal
+            Return objAddressBook.DeleteContact(ContactUC, UserID)
         Catch Ex As Exception
             Throw New Exception(Ex.Message, Ex.InnerException)
         End Try
@@ -120,9 +117,7 @@ Public Class SRBLAddressBook
     ' *******************************************************************************
     Public Function SaveContactLocation(ByVal ContactLocation As ZallaLix.clsAddressBookLocation) As Boolean
 
-        Dim blnRetVal As Boolean
-        blnRetVal = objAddressBook.SaveContactLocation(ContactLocation)
-        Return blnRetVal
+        Return objAddressBook.SaveContactLocation(ContactLocation)
 
     End Function
 
@@ -393,11 +388,7 @@ Public Class SRBLAddressBook
     Public Function GetContactInfo(ByVal pUniqueCode As Integer) As ZallaLix.clsAddressBook
 
         Try
-            Dim Contact As ZallaLix.clsAddressBook
-
-            Contact = objAddressBook.GetContactInfo(pUniqueCode)
-
-            Return Contact
+            Return objAddressBook.GetContactInfo(pUniqueCode)
         Catch Ex As Exception
             Throw New Exception(Ex.Message, Ex.InnerException)
         End Try
@@ -412,11 +403,7 @@ Public Class SRBLAddressBook
     Public Function IsContactMainContact(ByVal UniqueCode As Integer) As Boolean
 
         Try
-            Dim blRetVal As Boolean
-
-            blRetVal = objAddressBook.IsContactMainContact(UniqueCode)
-
-            Return blRetVal
+            Return objAddressBook.IsContactMainContact(UniqueCode)
         Catch Ex As Exception
             Throw New Exception(Ex.Message, Ex.InnerException)
         End Try
@@ -429,11 +416,7 @@ Public Class SRBLAddressBook
     Public Function IsContactUser(ByVal UniqueCode As Integer) As Boolean
 
         Try
-            Dim blRetVal As Boolean
-
-            blRetVal = objAddressBook.IsContactUser(UniqueCode)
-
-            Return blRetVal
+            Return objAddressBook.IsContactUser(UniqueCode)
         Catch Ex As Exception
             Throw New Exception(Ex.Message, Ex.InnerException)
         End Try
@@ -765,12 +748,9 @@ Public Class SRBLAddressBook
     Public Function GetContactsForUser(ByVal UserID As String, ByVal UserUC As Integer, ByVal ts As clsTeamSettings, ByVal teamucs As String, Optional ByVal ValueColumnName As String = "Value", Optional ByVal DisplayColumnFields As String = "tblAddressBook.ABookFileAs", Optional ByVal DisplayColumnName As String = "Display", Optional ByVal AdditionalFields As String = "", Optional ByVal WhereIn As String = "", Optional ByVal OrderBy As String = "tblAddressBook.ABookFileAs", Optional ByVal ExcludeCurrentUser As Boolean = False, Optional ByVal OnlyMyContacts As Boolean = False, Optional ByVal ContactEntityType As Long = 0, Optional ByVal ContactClassType As Long = 0, Optional ByVal extrajoin As String = "", Optional ByVal wherefilter As String = "") As DataTable
 
         Try
-            Dim dt As DataTable
             Dim sql As String
             sql = GetContactsForUserSQL(UserID, UserUC, ts, teamucs, ValueColumnName, DisplayColumnFields, DisplayColumnName, AdditionalFields, WhereIn, OrderBy, ExcludeCurrentUser, OnlyMyContacts, ContactEntityType, ContactClassType, extrajoin, wherefilter, False)
-            dt = objAddressBook.GetContactsForUser(sql)
-
-            Return dt
+            Return objAddressBook.GetContactsForUser(sql)
         Catch Ex As Exception
             Throw New Exception(Ex.Message, Ex.InnerException)
         End Try
@@ -872,14 +852,10 @@ Public Class SRBLAddressBook
 
     End Function
     Public Function GetABookWatchers(ByVal UC As Integer) As String
-        Dim retString As String
-        retString = objAddressBook.GetABookWatchers(UC)
-        Return retString
+        Return objAddressBook.GetABookWatchers(UC)
     End Function
     Public Function GetABookWatchersForSql(ByVal UC As Integer) As String
-        Dim retString As String
-        retString = objAddressBook.GetABookWatchersForSql(UC)
-        Return retString
+        Return objAddressBook.GetABookWatchersForSql(UC)
     End Function
     Public Function SetContactWatchers(ByVal ContactUC As Integer, ByVal Watchers As String, ByVal UserID As String) As Boolean
         Dim i As Integer
@@ -900,31 +876,21 @@ Public Class SRBLAddressBook
         SetContactWatchers = True
     End Function
     Public Function GetActivityList(ByVal ContactUC As Integer) As DataTable
-        Dim dt As DataTable
-        dt = objAddressBook.GetActivityList(ContactUC)
-        Return dt
+        Return objAddressBook.GetActivityList(ContactUC)
     End Function
     Public Function GetActivity(ByVal ActivityUC As Integer) As ZallaLix.clsAddressBookActivity
-        Dim objActivity As ZallaLix.clsAddressBookActivity
-        objActivity = objAddressBook.GetActivity(ActivityUC)
-        Return objActivity
+        Return objAddressBook.GetActivity(ActivityUC)
     End Function
     Public Function UpdateActivity(ByVal objActivity As ZallaLix.clsAddressBookActivity) As Boolean
-        Dim blnRetVal As Boolean
-        blnRetVal = objAddressBook.UpdateActivity(objActivity)
-        Return blnRetVal
+        Return objAddressBook.UpdateActivity(objActivity)
     End Function
 
     Public Function GetContactOwner(ByVal ABookUC As Integer) As String
-        Dim OwnerList As String
-        OwnerList = objAddressBook.GetContactOwner(ABookUC)
-        Return OwnerList
+        Return objAddressBook.GetContactOwner(ABookUC)
     End Function
 
     Public Function ReplaceContactInformation(ByVal MainUC As Long, ByVal UC1 As Long) As Boolean
-        Dim blnRetVal As Boolean
-        blnRetVal = objAddressBook.ReplaceContactInformation(MainUC, UC1)
-        Return blnRetVal
+        Return objAddressBook.ReplaceContactInformation(MainUC, UC1)
     End Function
 
     Public Function DuplicateContactScan() As DataSet
@@ -934,15 +900,11 @@ Public Class SRBLAddressBook
 
     End Function
     Public Function UpdateLastVerified(ByVal ABookUC As Integer) As Boolean
-        Dim blnRetVal As Boolean
-        blnRetVal = objAddressBook.UpdateLastVerified(ABookUC)
-        Return blnRetVal
+        Return objAddressBook.UpdateLastVerified(ABookUC)
     End Function
 
     Public Function GetABookCompanEntityInfo(ByVal ABookUC As Integer) As System.Data.DataTable
-        Dim dtCompanyInfo As System.Data.DataTable
-        dtCompanyInfo = objAddressBook.GetABookCompanEntityInfo(ABookUC)
-        Return dtCompanyInfo
+        Return objAddressBook.GetABookCompanEntityInfo(ABookUC)
 
     End Function
 
@@ -954,8 +916,6 @@ Public Class SRBLAddressBook
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetABookNotes(ByVal ABookUC As Integer) As String
-        Dim strNotes As String
-        strNotes = objAddressBook.GetABookNotes(ABookUC)
-        Return strNotes
+        Return objAddressBook.GetABookNotes(ABookUC)
     End Function
 End Class

@@ -75,9 +75,7 @@ Public Class SRBLCommissions
     End Function
 
     Public Function IsUserSplitOnCommission(ByVal CurrentUserContactUC As Integer, ByVal TableUC_FK As Integer, ByVal RecordUC_FK As Integer) As Boolean
-        Dim ret As Boolean
-        ret = objCommissions.IsUserSplitOnCommission(CurrentUserContactUC, TableUC_FK, RecordUC_FK)
-        Return ret
+        Return objCommissions.IsUserSplitOnCommission(CurrentUserContactUC, TableUC_FK, RecordUC_FK)
     End Function
 
     ''' <summary>

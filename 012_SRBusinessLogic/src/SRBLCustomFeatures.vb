@@ -9,10 +9,7 @@ Public Class SRBLCustomFeatures
     End Sub
 
     Public Function GetCustomFeatures() As clsCustomFeatures
-        Dim customfeatures As clsCustomFeatures
-        customfeatures = objCustomFeatures.GetCustomFeatures()
-
-        Return customfeatures
+        Return objCustomFeatures.GetCustomFeatures()
     End Function
 
 End Class

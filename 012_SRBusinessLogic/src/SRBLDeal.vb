@@ -15,10 +15,7 @@ Public Class SRBLDeal
     End Sub
 
     Public Function GetDealTypes() As DataSet
-        Dim dsDealTypes As DataSet
-        dsDealTypes = objDeal.GetDealTypes()
-
-        Return dsDealTypes
+        Return objDeal.GetDealTypes()
     End Function
 
     Public Function GetDealListByType(ByVal pDealType As Integer, ByVal pABookUCs As String, ByVal ts As clsAdmin.clsTeamSettings, ByVal teamucs As String, ByVal pUserIDs As String, Optional ByVal pOnlyMyDeals As Boolean = False, Optional ByVal pCanView As Boolean = True, Optional ByVal pCanApprove As Boolean = True, Optional ByVal pDealUC As Long = 0) As DataSet
@@ -112,11 +109,7 @@ Public Class SRBLDeal
     Public Function GetDealsForUser(ByVal userucs As String, ByVal ts As clsAdmin.clsTeamSettings, ByVal teamucs As String, Optional ByVal ValueColumnName As String = "Value", Optional ByVal DisplayColumnName As String = "Display", Optional ByVal WhereIn As String = "", Optional ByVal OrderBy As String = "D.DealName", Optional ByVal DisplayColumnFields As String = "D.DealName", Optional ByVal AdditionalFields As String = "", Optional ByVal OnlyMyDeals As Boolean = False, Optional ByVal extrajoin As String = "", Optional ByVal wherefilter As String = "", Optional ByVal dealtype As FenriLio.Enums.eDealTypes = 0, Optional ByVal includearchived As Boolean = False) As DataTable
         Dim sql As String = GetDealsForUserSQL(userucs, ts, teamucs, ValueColumnName, DisplayColumnName, WhereIn, OrderBy, DisplayColumnFields, AdditionalFields, OnlyMyDeals, extrajoin, wherefilter, dealtype, includearchived)
 
-        Dim dt As DataTable
-
-        dt = objDeal.GetDealsForUser(sql)
-
-        Return dt
+        Return objDeal.GetDealsForUser(sql)
     End Function
 
     Public Function GetDealsForUserSQL(ByVal userucs As String, ByVal ts As clsAdmin.clsTeamSettings, ByVal teamucs As String, Optional ByVal ValueColumnName As String = "Value", Optional ByVal DisplayColumnName As String = "Display", Optional ByVal WhereIn As String = "", Optional ByVal OrderBy As String = "D.DealName", Optional ByVal DisplayColumnFields As String = "D.DealName", Optional ByVal AdditionalFields As String = "", Optional ByVal OnlyMyDeals As Boolean = False, Optional ByVal extrajoin As String = "", Optional ByVal wherefilter As String = "", Optional ByVal dealtype As FenriLio.Enums.eDealTypes = 0, Optional ByVal includearchived As Boolean = False) As String

@@ -13,35 +13,22 @@ Public Class SRBLDealLeasing
     ''' </summary>
     Public Function SaveDealLeasing(ByVal dealleasing As clsDealLeasing) As Boolean
         Dim objdeal As New SRBLDeal
-        Dim dl_offer_history As Boolean
-        dl_offer_history = objDealLeasing.SaveDealLeasing(dealleasing)
-
-        Return dl_offer_history
+        Return objDealLeasing.SaveDealLeasing(dealleasing)
 
     End Function
     Public Function GetDealLeasing(ByVal UniqueCode As Long) As clsDealLeasing
-        Dim dl_offer As clsDealLeasing
-        dl_offer = objDealLeasing.GetDealLeasing(UniqueCode)
-        Return dl_offer
+        Return objDealLeasing.GetDealLeasing(UniqueCode)
     End Function
     Public Function DeleteDealLeasing(ByVal UniqueCode As Long) As Boolean
 
-        Dim dl_offer_delete As Boolean
-
-        dl_offer_delete = objDealLeasing.DeleteDealLeasing(UniqueCode)
-
-        Return dl_offer_delete
+        Return objDealLeasing.DeleteDealLeasing(UniqueCode)
 
     End Function
 
     Public Function GetDealLeasingCollection(ByVal PropertyUC As Long) As clsDealLeasingCollection
-        Dim DealLeasingcol As clsDealLeasingCollection
-        DealLeasingcol = objDealLeasing.GetDealLeasingCollection(PropertyUC)
-        Return DealLeasingcol
+        Return objDealLeasing.GetDealLeasingCollection(PropertyUC)
     End Function
     Public Function SaveDealLeasingCollection(ByVal PropertyUC As Long, ByVal DealLeasingcol As clsDealLeasingCollection) As Boolean
-        Dim dl_offer_history As Boolean
-        dl_offer_history = objDealLeasing.SaveDealLeasingCollection(PropertyUC, DealLeasingcol)
-        Return dl_offer_history
+        Return objDealLeasing.SaveDealLeasingCollection(PropertyUC, DealLeasingcol)
     End Function
 End Class

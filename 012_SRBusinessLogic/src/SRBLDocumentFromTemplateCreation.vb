@@ -46,15 +46,12 @@ Partial Public Class SRBLDocumentFromTemplateCreation
     Private Function GetDataTable(ByVal sql As String) As DataTable
         'RETURNS A DATATABLE OBJECT GIVEN A SQL STATEMENT
 
-        Dim dt As DataTable
         Dim da As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
 
         da.SQL = sql
         da.InitializeCommand()
 
-        dt = da.GetDataTable
-
-        Return dt
+        Return da.GetDataTable
     End Function
 
     ''' <summary>

@@ -9,10 +9,7 @@ Public Class SRBLEmailDocProc
 
     Public Function GetEmailDocList(ByVal UserID As String, ByVal OnlyCompleted As Boolean, ByVal OnlyCurrent As Boolean, ByVal OnlyOverdue As Boolean, ByVal DocType As String) As DataTable
 
-		Dim myDT As DataTable
-        myDT = objEMailDocProc.GetEmailDocList(UserID, OnlyCompleted, OnlyCurrent, OnlyOverdue, DocType)
-
-        Return myDT
+        Return objEMailDocProc.GetEmailDocList(UserID, OnlyCompleted, OnlyCurrent, OnlyOverdue, DocType)
 
     End Function
 

@@ -12,31 +12,22 @@ Public Class SRBLEmailTemplates
 
     Public Function SaveEmailTemplate(ByVal myEmailTemplate As ZallaLix.clsEmailTemplate) As Integer
 
-        Dim iEmailTemplateUC As Integer
-
-        iEmailTemplateUC = objEmailTemplates.SaveEmailTemplate(myEmailTemplate)
-
-        Return iEmailTemplateUC
+        Return objEmailTemplates.SaveEmailTemplate(myEmailTemplate)
 
     End Function
 
     Public Function GetEmailTemplate(ByVal EmailTemplateUC As Integer) As ZallaLix.clsEmailTemplate
-        Dim myEmailTemplate As ZallaLix.clsEmailTemplate
-        myEmailTemplate = objEmailTemplates.GetEmailTemplate(EmailTemplateUC)
-        Return myEmailTemplate
+        Return objEmailTemplates.GetEmailTemplate(EmailTemplateUC)
 
     End Function
 
     Public Function GetEmailTemplatesForUser(Optional ByVal Fields As String = "ET.EmailTemplateUC AS Value, ET.EmailTemplateDescription AS Display", Optional ByVal OrderBy As String = "ET.EmailTemplateDescription", Optional ByVal extrajoin As String = "", Optional ByVal wherefilter As String = "", Optional ByVal IncludeDeleted As Boolean = False, Optional ByVal myteams As String = "") As DataTable
 
         Dim strSQL As String
-        Dim myDT As DataTable
 
         strSQL = GetEmailTemplatesForUserSQL(Fields, OrderBy, extrajoin, wherefilter, IncludeDeleted, myteams)
 
-        myDT = objEmailTemplates.GetDataTable(strSQL)
-
-        Return myDT
+        Return objEmailTemplates.GetDataTable(strSQL)
 
     End Function
 

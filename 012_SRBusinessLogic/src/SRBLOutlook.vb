@@ -822,7 +822,6 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
     Private Function GetSREntryTypeStringFromOutlookString(ByVal OutlookCategories As String) As String
         Dim dataaccess As New SYSATRABase("TalneVio LLC", "TalneVio")
         Dim srabookentrytypeucs As DataTable
-        Dim sCategoryString As String
         OutlookCategories = TrimSpacesInString(OutlookCategories)
         dataaccess.SQL = "SELECT Token, isnull(OCM.OutlookCategoriesMapABookEntryTypeUC_FK, '') as OutlookCategories " & _
             " FROM dbo.uft_GLB_Str2Tbl ('" & FenriLio.Functions.SQLFormat.Apostrophe(OutlookCategories) & "', ',') " & _
@@ -831,8 +830,7 @@ L0:     olMail2 = CType(olApp.CreateItem(0), Outlook.MailItem) 'ol.NewItem
         dataaccess.InitializeCommand()
 
         srabookentrytypeucs = dataaccess.GetDataTable
-        sCategoryString = GetCommaSeparatedStringFromDataTable(srabookentrytypeucs, "OutlookCategories", False, "", True, ",")
-        Return sCategoryString
+        Return GetCommaSeparatedStringFromDataTable(srabookentrytypeucs, "OutlookCategories", False, "", True, ",")
     End Function
 
 End Class

@@ -44,25 +44,20 @@ Public Class SRBLLeads
         objLeads = New SYSATRALeads("TalneVio LLC", "TalneVio")
     End Sub
     Public Function SaveLead(ByVal myLead As clsLead) As Integer
-        Dim returnCode As Integer = objLeads.SaveLead(myLead)
-        Return returnCode
+        Return objLeads.SaveLead(myLead)
     End Function
     Public Function GetStartingLeadStatus() As Integer
-        Dim leadStatus As Integer = objLeads.GetStartingLeadStatus()
-        Return leadStatus
+        Return objLeads.GetStartingLeadStatus()
     End Function
     Public Function GetLeadsForUser(ByVal UserID_FK As String) As DataSet
-        Dim ds As DataSet = objLeads.GetLeadsForUser(UserID_FK)
-        Return ds
+        Return objLeads.GetLeadsForUser(UserID_FK)
     End Function
     Public Function GetLead(ByVal LeadUC As Integer) As ZallaLix.clsLead
-        Dim myLead As clsLead = objLeads.GetLead(LeadUC)
-        Return myLead
+        Return objLeads.GetLead(LeadUC)
     End Function
 
     Public Function GetLeadsToBeAssigned(ByVal sql As String) As DataSet
-        Dim ds As DataSet = objLeads.GetLeadsToBeAssigned(sql)
-        Return ds
+        Return objLeads.GetLeadsToBeAssigned(sql)
     End Function
 
     Public Function AssignLeads(ByVal myLead As clsLead) As Boolean
