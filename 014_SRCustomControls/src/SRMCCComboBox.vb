@@ -87,7 +87,7 @@ Public Class SRMCCComboBox
         Me.DataSource = dt
         ' RetrieveStructure builds the grid columns from dt, so it must run before the column
         ' lookups below.
-        DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).RetrieveStructure()
+        Me.DropDownList.RetrieveStructure()
         Me.DropDownList.DisplayMember = "Display"
         Me.DropDownList.ValueMember = "Value"
         Me.DropDownList.Columns("Value").Visible = False
@@ -108,12 +108,12 @@ Public Class SRMCCComboBox
                 Me.DropDownList.Columns("Display").Visible = False
             End If
         End If
-        DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).AutoSizeColumns()
+        Me.DropDownList.AutoSizeColumns()
 
         If columnheaders Then
-            DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).ColumnHeaders = Janus.Windows.GridEX.InheritableBoolean.True
+            Me.DropDownList.ColumnHeaders = Janus.Windows.GridEX.InheritableBoolean.True
         Else
-            DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).ColumnHeaders = Janus.Windows.GridEX.InheritableBoolean.False
+            Me.DropDownList.ColumnHeaders = Janus.Windows.GridEX.InheritableBoolean.False
         End If
 
         ' Runs even without keepselected; sel is then Nothing, which counts as empty and clears
@@ -130,9 +130,9 @@ Public Class SRMCCComboBox
         Dim row As Integer
         Dim bValue As String
 
-        For row = 0 To DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).RowCount - 1
-            If Not IsDBNull(DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells(column).Value) AndAlso DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells(column).Value = value Then
-                bValue = If(IsDBNull(DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells("Value").Value), Nothing, DirectCast(Me.DropDownList, Janus.Windows.GridEX.GridEX).GetRow(row).Cells("Value").Value)
+        For row = 0 To Me.DropDownList.RowCount - 1
+            If Not IsDBNull(Me.DropDownList.GetRow(row).Cells(column).Value) AndAlso Me.DropDownList.GetRow(row).Cells(column).Value = value Then
+                bValue = If(IsDBNull(Me.DropDownList.GetRow(row).Cells("Value").Value), Nothing, Me.DropDownList.GetRow(row).Cells("Value").Value)
             End If
         Next
 
