@@ -716,7 +716,7 @@ Public Class SYSATRADatabaseUpdates
                 RaiseEvent ProcessingUpdateSet(i + 1, dttable.Rows.Count, "Processing custom field updates")
 
                 objCustomAttribute.CustomAttributeUC = ""
-                objCustomAttribute.CustomAttributeTableUC_FK = CStr(2)
+                objCustomAttribute.CustomAttributeTableUC_FK = CStr(FenriLio.Enums.eTables.ePropertyTable)
                 objCustomAttribute.CustomAttributeRecordUC_FK = dttable.Rows(i).Item("PropertyUC") & ""
                 objCustomAttribute.CustomAttributeFieldUC_FK = dttable.Rows(i).Item("FieldUC") & ""
                 objCustomAttribute.CustomAttributeFieldValue = dttable.Rows(i).Item("Value") & ""
@@ -1375,7 +1375,7 @@ Public Class SYSATRADatabaseUpdates
                     End If
 
                     If additem Then
-                        objContactProfile.ABookProfileClassTypeUC_FK = CStr(1)
+                        objContactProfile.ABookProfileClassTypeUC_FK = CStr(FenriLio.Enums.eABookProfileTypes.eBuyer)
                         objContactProfile.ABookProfileNotes = dtContact.Rows(i).Item("ContactProfileNotes") & ""
                         objContactProfile.ABookProfileDealStatusIsActive = dtContact.Rows(i).Item("ContactProfileIsActive") & ""
                         objContactProfile.ABookProfilePropertyTypes = dtContact.Rows(i).Item("ContactProfilePropTypes") & ""
@@ -1885,7 +1885,7 @@ Public Class SYSATRADatabaseUpdates
                     ' An entered date that IsDate rejects is replaced by the current time,
                     ' formatted "M/d/yyyy h:mm:ss tt".
                     commentguy = IIf(IsDate(dtcommgot.Rows(i).Item("DateTimeEntered") & ""), dtcommgot.Rows(i).Item("DateTimeEntered"), GlobalFunctions.GetNow("M/d/yyyy h:mm:ss tt"))
-                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(10) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
+                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(FenriLio.Enums.eTables.eQuoteTable) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
 
                     SQL = SQL & vbNewLine & "UPDATE tblDealFinancingQuote SET DealFinancingQuoteComments=NULL WHERE DealFinancingQuoteUC=" & dealquoteuc
                 Next
@@ -1909,7 +1909,7 @@ Public Class SYSATRADatabaseUpdates
 
                     dealquoteuc = Val(dtcommgot.Rows(i).Item("DealBrokerageBidUC") & "")
                     commentguy = IIf(IsDate(dtcommgot.Rows(i).Item("DateTimeEntered") & ""), dtcommgot.Rows(i).Item("DateTimeEntered"), GlobalFunctions.GetNow("M/d/yyyy h:mm:ss tt"))
-                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(11) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
+                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(FenriLio.Enums.eTables.eBidTable) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
 
                     SQL = SQL & vbNewLine & "UPDATE tblDealBrokerageBid SET DealBrokerageBidComments=NULL WHERE DealBrokerageBidUC=" & dealquoteuc
 
@@ -1933,7 +1933,7 @@ Public Class SYSATRADatabaseUpdates
 
                     dealquoteuc = Val(dtcommgot.Rows(i).Item("DealLeasingOfferUC") & "")
                     commentguy = IIf(IsDate(dtcommgot.Rows(i).Item("DateTimeEntered") & ""), dtcommgot.Rows(i).Item("DateTimeEntered"), GlobalFunctions.GetNow("M/d/yyyy h:mm:ss tt"))
-                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(12) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
+                    SQL = SQL & vbNewLine & "INSERT INTO tblNotes(NoteUC, NoteTableUC_FK, NoteRecordUC_FK, Note, NoteWhoEnteredUserLogin_FK, NoteDateTimeEntered) VALUES (" & GetNextUniqueCode("tblNotes", "NoteUC", "", 0, False) & ", " & CStr(FenriLio.Enums.eTables.eLeaseTable) & ", " & dealquoteuc & ", '" & Apostrophe(dtcommgot.Rows(i).Item("Comments") & "") & "', '" & Apostrophe(dtcommgot.Rows(i).Item("WhoEntered") & "") & "', '" & commentguy & "')"
 
                     SQL = SQL & vbNewLine & "UPDATE tblDealLeasingOffer SET DealLeasingOfferComments=NULL WHERE DealLeasingOfferUC=" & dealquoteuc
 
