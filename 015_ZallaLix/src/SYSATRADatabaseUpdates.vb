@@ -510,13 +510,11 @@ Public Class SYSATRADatabaseUpdates
         Catch ex As SqlException
             If IgnoreErrorMessages Then
 
-                Dim sex As SqlException = CType(ex, SqlException)
-
                 ' When IgnoreErrorMessages is True, a SqlException with one of these numbers
                 ' is swallowed and the next batch runs. Any other number, or any error when
                 ' the flag is False, is rethrown as a plain Exception. Its message holds the
                 ' file path, the file line and the batch text.
-                Select Case sex.Number
+                Select Case ex.Number
                     Case 3728
                     Case 3701
                     Case 3726
@@ -535,7 +533,7 @@ Public Class SYSATRADatabaseUpdates
                         ' line or the last line. LineNumber counts from the start of the
                         ' batch, so the two together locate the statement.
                         Throw New Exception( _
-                            "SQL Exception #" & CStr(sex.Number) & ": " & CType(ex, Exception).ToString & "(Line #: " & CStr(sex.LineNumber) & ")" _
+                            "SQL Exception #" & CStr(ex.Number) & ": " & ex.ToString & "(Line #: " & CStr(ex.LineNumber) & ")" _
                             & ControlChars.NewLine & "Update File: " & updatefilename _
                             & ControlChars.NewLine & "Update File Line #: " & updatefilelinenum _
                             & ControlChars.NewLine & "SQL Batch: " & SqlBatch)
@@ -543,10 +541,8 @@ Public Class SYSATRADatabaseUpdates
 
             Else
 
-                Dim sex As SqlException = CType(ex, SqlException)
-
                 Throw New Exception( _
-                    "SQL Exception #" & CStr(sex.Number) & ": " & CType(ex, Exception).ToString & "(Line #: " & CStr(sex.LineNumber) & ")" _
+                    "SQL Exception #" & CStr(ex.Number) & ": " & ex.ToString & "(Line #: " & CStr(ex.LineNumber) & ")" _
                     & ControlChars.NewLine & "Update File: " & updatefilename _
                     & ControlChars.NewLine & "Update File Line #: " & updatefilelinenum _
                     & ControlChars.NewLine & "SQL Batch: " & SqlBatch)

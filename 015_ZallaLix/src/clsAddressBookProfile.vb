@@ -77,7 +77,7 @@ Public Class clsAddressBookProfile
             ABookProfileUC = m_ABookProfileUC
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileUC = CStr(Value)
+            m_ABookProfileUC = Value
         End Set
     End Property
 
@@ -86,7 +86,7 @@ Public Class clsAddressBookProfile
             ABookUC_FK = m_ABookUC_FK
         End Get
         Set(ByVal Value As String)
-            m_ABookUC_FK = CStr(Value)
+            m_ABookUC_FK = Value
         End Set
     End Property
 
@@ -95,7 +95,7 @@ Public Class clsAddressBookProfile
             ABookProfileNum = m_ABookProfileNum
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileNum = CStr(Value)
+            m_ABookProfileNum = Value
         End Set
     End Property
 
@@ -132,7 +132,7 @@ Public Class clsAddressBookProfile
             ABookProfileDealStatusIsActive = m_ABookProfileDealStatusIsActive
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileDealStatusIsActive = CStr(Value)
+            m_ABookProfileDealStatusIsActive = Value
         End Set
     End Property
 
@@ -144,7 +144,7 @@ Public Class clsAddressBookProfile
             ABookProfilePropertyTypes = m_ABookProfilePropertyTypes
         End Get
         Set(ByVal Value As String)
-            m_ABookProfilePropertyTypes = CStr(Value)
+            m_ABookProfilePropertyTypes = Value
         End Set
     End Property
 
@@ -153,7 +153,7 @@ Public Class clsAddressBookProfile
             ABookProfileStates = m_ABookProfileStates
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileStates = CStr(Value)
+            m_ABookProfileStates = Value
         End Set
     End Property
 
@@ -162,7 +162,7 @@ Public Class clsAddressBookProfile
             ABookProfileCities = m_ABookProfileCities
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileCities = CStr(Value)
+            m_ABookProfileCities = Value
         End Set
     End Property
 
@@ -171,7 +171,7 @@ Public Class clsAddressBookProfile
             ABookProfileNeighborhoods = m_ABookProfileNeighborhoods
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileNeighborhoods = CStr(Value)
+            m_ABookProfileNeighborhoods = Value
         End Set
     End Property
 
@@ -180,7 +180,7 @@ Public Class clsAddressBookProfile
             ABookProfileNotes = m_ABookProfileNotes
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileNotes = CStr(Value)
+            m_ABookProfileNotes = Value
         End Set
     End Property
 
@@ -192,7 +192,7 @@ Public Class clsAddressBookProfile
             ABookProfileDateTimeEntered = m_ABookProfileDateTimeEntered
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileDateTimeEntered = CStr(Value)
+            m_ABookProfileDateTimeEntered = Value
         End Set
     End Property
 
@@ -204,7 +204,7 @@ Public Class clsAddressBookProfile
             ABookProfileWhoEnteredUserLogin_FK = m_ABookProfileWhoEnteredUserLogin_FK
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileWhoEnteredUserLogin_FK = CStr(Value)
+            m_ABookProfileWhoEnteredUserLogin_FK = Value
         End Set
     End Property
 
@@ -213,7 +213,7 @@ Public Class clsAddressBookProfile
             ABookProfileDateTimeModified = m_ABookProfileDateTimeModified
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileDateTimeModified = CStr(Value)
+            m_ABookProfileDateTimeModified = Value
         End Set
     End Property
 
@@ -222,7 +222,7 @@ Public Class clsAddressBookProfile
             ABookProfileWhoModifiedUserLogin_FK = m_ABookProfileWhoModifiedUserLogin_FK
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileWhoModifiedUserLogin_FK = CStr(Value)
+            m_ABookProfileWhoModifiedUserLogin_FK = Value
         End Set
     End Property
 

@@ -65,7 +65,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             Needs1031 = m_Needs1031
         End Get
         Set(ByVal Value As String)
-            m_Needs1031 = CStr(Value)
+            m_Needs1031 = Value
         End Set
     End Property
 
@@ -74,7 +74,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             Needs1031ByDate = m_Needs1031ByDate
         End Get
         Set(ByVal Value As String)
-            m_Needs1031ByDate = CStr(Value)
+            m_Needs1031ByDate = Value
         End Set
     End Property
 
@@ -83,7 +83,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             Needs1031Amount = m_Needs1031Amount
         End Get
         Set(ByVal Value As String)
-            m_Needs1031Amount = CStr(Value)
+            m_Needs1031Amount = Value
         End Set
     End Property
 
@@ -96,7 +96,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             PriceFrom = m_PriceFrom
         End Get
         Set(ByVal Value As String)
-            m_PriceFrom = CStr(Value)
+            m_PriceFrom = Value
         End Set
     End Property
 
@@ -105,7 +105,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             PriceTo = m_PriceTo
         End Get
         Set(ByVal Value As String)
-            m_PriceTo = CStr(Value)
+            m_PriceTo = Value
         End Set
     End Property
 
@@ -117,7 +117,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             GRMFrom = m_GRMFrom
         End Get
         Set(ByVal Value As String)
-            m_GRMFrom = CStr(Value)
+            m_GRMFrom = Value
         End Set
     End Property
 
@@ -126,7 +126,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             GRMTo = m_GRMTo
         End Get
         Set(ByVal Value As String)
-            m_GRMTo = CStr(Value)
+            m_GRMTo = Value
         End Set
     End Property
 
@@ -138,7 +138,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             PricePerSqFtFrom = m_PricePerSqFtFrom
         End Get
         Set(ByVal Value As String)
-            m_PricePerSqFtFrom = CStr(Value)
+            m_PricePerSqFtFrom = Value
         End Set
     End Property
 
@@ -147,7 +147,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             PricePerSqFtTo = m_PricePerSqFtTo
         End Get
         Set(ByVal Value As String)
-            m_PricePerSqFtTo = CStr(Value)
+            m_PricePerSqFtTo = Value
         End Set
     End Property
 
@@ -156,7 +156,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             SqFtFrom = m_SqFtFrom
         End Get
         Set(ByVal Value As String)
-            m_SqFtFrom = CStr(Value)
+            m_SqFtFrom = Value
         End Set
     End Property
 
@@ -165,7 +165,7 @@ Public MustInherit Class clsAddressBookProfileBuyerInvestorBase
             SqFtTo = m_SqFtTo
         End Get
         Set(ByVal Value As String)
-            m_SqFtTo = CStr(Value)
+            m_SqFtTo = Value
         End Set
     End Property
 #End Region

@@ -42,7 +42,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorCommercial
             AvailableDownPayment = m_AvailableDownPayment
         End Get
         Set(ByVal Value As String)
-            m_AvailableDownPayment = CStr(Value)
+            m_AvailableDownPayment = Value
         End Set
     End Property
 
@@ -51,7 +51,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorCommercial
             MaxLTV = m_MaxLTV
         End Get
         Set(ByVal Value As String)
-            m_MaxLTV = CStr(Value)
+            m_MaxLTV = Value
         End Set
     End Property
 
@@ -63,7 +63,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorCommercial
             MaxPurchasePrice = m_MaxPurchasePrice
         End Get
         Set(ByVal Value As String)
-            m_MaxPurchasePrice = CStr(Value)
+            m_MaxPurchasePrice = Value
         End Set
     End Property
 

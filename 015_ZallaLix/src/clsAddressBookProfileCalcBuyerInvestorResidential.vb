@@ -68,7 +68,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             DownPayment = m_DownPayment
         End Get
         Set(ByVal Value As String)
-            m_DownPayment = CStr(Value)
+            m_DownPayment = Value
         End Set
     End Property
 
@@ -77,7 +77,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             Income = m_Income
         End Get
         Set(ByVal Value As String)
-            m_Income = CStr(Value)
+            m_Income = Value
         End Set
     End Property
 
@@ -86,7 +86,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             TotalDebt = m_TotalDebt
         End Get
         Set(ByVal Value As String)
-            m_TotalDebt = CStr(Value)
+            m_TotalDebt = Value
         End Set
     End Property
 
@@ -98,7 +98,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             DebtRatio = m_DebtRatio
         End Get
         Set(ByVal Value As String)
-            m_DebtRatio = CStr(Value)
+            m_DebtRatio = Value
         End Set
     End Property
 
@@ -111,7 +111,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             LTV = m_LTV
         End Get
         Set(ByVal Value As String)
-            m_LTV = CStr(Value)
+            m_LTV = Value
         End Set
     End Property
 
@@ -120,7 +120,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             Rate = m_Rate
         End Get
         Set(ByVal Value As String)
-            m_Rate = CStr(Value)
+            m_Rate = Value
         End Set
     End Property
 
@@ -129,7 +129,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             Amort = m_Amort
         End Get
         Set(ByVal Value As String)
-            m_Amort = CStr(Value)
+            m_Amort = Value
         End Set
     End Property
 
@@ -141,7 +141,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             BasedOnMtgDown = m_BasedOnMtgDown
         End Get
         Set(ByVal Value As String)
-            m_BasedOnMtgDown = CStr(Value)
+            m_BasedOnMtgDown = Value
         End Set
     End Property
 
@@ -150,7 +150,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             BasedOnDownLTV = m_BasedOnDownLTV
         End Get
         Set(ByVal Value As String)
-            m_BasedOnDownLTV = CStr(Value)
+            m_BasedOnDownLTV = Value
         End Set
     End Property
 
@@ -159,7 +159,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             BasedOnMtgLTV = m_BasedOnMtgLTV
         End Get
         Set(ByVal Value As String)
-            m_BasedOnMtgLTV = CStr(Value)
+            m_BasedOnMtgLTV = Value
         End Set
     End Property
 
@@ -171,7 +171,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             MonthlyIncome = m_MonthlyIncome
         End Get
         Set(ByVal Value As String)
-            m_MonthlyIncome = CStr(Value)
+            m_MonthlyIncome = Value
         End Set
     End Property
 
@@ -183,7 +183,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             MonthlyCarPayment = m_MonthlyCarPayment
         End Get
         Set(ByVal Value As String)
-            m_MonthlyCarPayment = CStr(Value)
+            m_MonthlyCarPayment = Value
         End Set
     End Property
 
@@ -192,7 +192,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             MonthlyCCPayment = m_MonthlyCCPayment
         End Get
         Set(ByVal Value As String)
-            m_MonthlyCCPayment = CStr(Value)
+            m_MonthlyCCPayment = Value
         End Set
     End Property
 
@@ -201,7 +201,7 @@ Public Class clsAddressBookProfileCalcBuyerInvestorResidential
             MonthlyOtherPayment = m_MonthlyOtherPayment
         End Get
         Set(ByVal Value As String)
-            m_MonthlyOtherPayment = CStr(Value)
+            m_MonthlyOtherPayment = Value
         End Set
     End Property
 

@@ -48,7 +48,6 @@ Public Class clsAddressBookProfileCalcTenantCommercial
             Taxes = m_Taxes
         End Get
         Set(ByVal Value As String)
-            ' These setters skip CStr, which makes no difference since Value is already a String.
             m_Taxes = Value
         End Set
     End Property

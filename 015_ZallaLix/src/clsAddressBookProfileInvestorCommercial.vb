@@ -130,7 +130,7 @@ Public Class clsAddressBookProfileInvestorCommercial
             ABookProfileUC_FK = m_ABookProfileUC_FK
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileUC_FK = CStr(Value)
+            m_ABookProfileUC_FK = Value
         End Set
     End Property
 
@@ -139,7 +139,7 @@ Public Class clsAddressBookProfileInvestorCommercial
             AmountToInvest = m_AmountToInvest
         End Get
         Set(ByVal Value As String)
-            m_AmountToInvest = CStr(Value)
+            m_AmountToInvest = Value
         End Set
     End Property
 
@@ -148,7 +148,7 @@ Public Class clsAddressBookProfileInvestorCommercial
             MinIRR = m_MinIRR
         End Get
         Set(ByVal Value As String)
-            m_MinIRR = CStr(Value)
+            m_MinIRR = Value
         End Set
     End Property
 #End Region

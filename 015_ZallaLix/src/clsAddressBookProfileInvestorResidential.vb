@@ -137,7 +137,7 @@ Public Class clsAddressBookProfileInvestorResidential
             ABookProfileUC_FK = m_ABookProfileUC_FK
         End Get
         Set(ByVal Value As String)
-            m_ABookProfileUC_FK = CStr(Value)
+            m_ABookProfileUC_FK = Value
         End Set
     End Property
 
@@ -150,7 +150,7 @@ Public Class clsAddressBookProfileInvestorResidential
             AmountToInvest = m_AmountToInvest
         End Get
         Set(ByVal Value As String)
-            m_AmountToInvest = CStr(Value)
+            m_AmountToInvest = Value
         End Set
     End Property
 
@@ -159,7 +159,7 @@ Public Class clsAddressBookProfileInvestorResidential
             MinIRR = m_MinIRR
         End Get
         Set(ByVal Value As String)
-            m_MinIRR = CStr(Value)
+            m_MinIRR = Value
         End Set
     End Property
 #End Region

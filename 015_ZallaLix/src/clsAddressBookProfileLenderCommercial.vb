@@ -129,8 +129,7 @@ Public Class clsAddressBookProfileLenderCommercial
             DoesShortTerm = m_DoesShortTerm
         End Get
         Set(ByVal Value As String)
-            ' Value is already a String, so CStr leaves it unchanged. Nothing stays Nothing.
-            m_DoesShortTerm = CStr(Value)
+            m_DoesShortTerm = Value
         End Set
     End Property
 
@@ -143,7 +142,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermLoanAmountFrom = m_ShortTermLoanAmountFrom
         End Get
         Set(ByVal Value As String)
-            m_ShortTermLoanAmountFrom = CStr(Value)
+            m_ShortTermLoanAmountFrom = Value
         End Set
     End Property
 
@@ -152,7 +151,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermLoanAmountTo = m_ShortTermLoanAmountTo
         End Get
         Set(ByVal Value As String)
-            m_ShortTermLoanAmountTo = CStr(Value)
+            m_ShortTermLoanAmountTo = Value
         End Set
     End Property
 
@@ -165,7 +164,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermInterestRateFrom = m_ShortTermInterestRateFrom
         End Get
         Set(ByVal Value As String)
-            m_ShortTermInterestRateFrom = CStr(Value)
+            m_ShortTermInterestRateFrom = Value
         End Set
     End Property
 
@@ -174,7 +173,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermInterestRateTo = m_ShortTermInterestRateTo
         End Get
         Set(ByVal Value As String)
-            m_ShortTermInterestRateTo = CStr(Value)
+            m_ShortTermInterestRateTo = Value
         End Set
     End Property
 
@@ -187,7 +186,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermSpreadRateFrom = m_ShortTermSpreadRateFrom
         End Get
         Set(ByVal Value As String)
-            m_ShortTermSpreadRateFrom = CStr(Value)
+            m_ShortTermSpreadRateFrom = Value
         End Set
     End Property
 
@@ -196,7 +195,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermSpreadRateTo = m_ShortTermSpreadRateTo
         End Get
         Set(ByVal Value As String)
-            m_ShortTermSpreadRateTo = CStr(Value)
+            m_ShortTermSpreadRateTo = Value
         End Set
     End Property
 
@@ -208,7 +207,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermTermFrom = m_ShortTermTermFrom
         End Get
         Set(ByVal Value As String)
-            m_ShortTermTermFrom = CStr(Value)
+            m_ShortTermTermFrom = Value
         End Set
     End Property
 
@@ -217,7 +216,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermTermTo = m_ShortTermTermTo
         End Get
         Set(ByVal Value As String)
-            m_ShortTermTermTo = CStr(Value)
+            m_ShortTermTermTo = Value
         End Set
     End Property
 
@@ -229,7 +228,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermMaxAmortization = m_ShortTermMaxAmortization
         End Get
         Set(ByVal Value As String)
-            m_ShortTermMaxAmortization = CStr(Value)
+            m_ShortTermMaxAmortization = Value
         End Set
     End Property
 
@@ -241,7 +240,7 @@ Public Class clsAddressBookProfileLenderCommercial
             ShortTermIndexes = m_ShortTermIndexes
         End Get
         Set(ByVal Value As String)
-            m_ShortTermIndexes = CStr(Value)
+            m_ShortTermIndexes = Value
         End Set
     End Property
 
@@ -255,7 +254,7 @@ Public Class clsAddressBookProfileLenderCommercial
             DoesPermanent = m_DoesPermanent
         End Get
         Set(ByVal Value As String)
-            m_DoesPermanent = CStr(Value)
+            m_DoesPermanent = Value
         End Set
     End Property
 
@@ -264,7 +263,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentLoanAmountFrom = m_PermanentLoanAmountFrom
         End Get
         Set(ByVal Value As String)
-            m_PermanentLoanAmountFrom = CStr(Value)
+            m_PermanentLoanAmountFrom = Value
         End Set
     End Property
 
@@ -273,7 +272,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentLoanAmountTo = m_PermanentLoanAmountTo
         End Get
         Set(ByVal Value As String)
-            m_PermanentLoanAmountTo = CStr(Value)
+            m_PermanentLoanAmountTo = Value
         End Set
     End Property
 
@@ -282,7 +281,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentInterestRateFrom = m_PermanentInterestRateFrom
         End Get
         Set(ByVal Value As String)
-            m_PermanentInterestRateFrom = CStr(Value)
+            m_PermanentInterestRateFrom = Value
         End Set
     End Property
 
@@ -291,7 +290,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentInterestRateTo = m_PermanentInterestRateTo
         End Get
         Set(ByVal Value As String)
-            m_PermanentInterestRateTo = CStr(Value)
+            m_PermanentInterestRateTo = Value
         End Set
     End Property
 
@@ -300,7 +299,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentSpreadRateFrom = m_PermanentSpreadRateFrom
         End Get
         Set(ByVal Value As String)
-            m_PermanentSpreadRateFrom = CStr(Value)
+            m_PermanentSpreadRateFrom = Value
         End Set
     End Property
 
@@ -309,7 +308,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentSpreadRateTo = m_PermanentSpreadRateTo
         End Get
         Set(ByVal Value As String)
-            m_PermanentSpreadRateTo = CStr(Value)
+            m_PermanentSpreadRateTo = Value
         End Set
     End Property
 
@@ -318,7 +317,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentTermFrom = m_PermanentTermFrom
         End Get
         Set(ByVal Value As String)
-            m_PermanentTermFrom = CStr(Value)
+            m_PermanentTermFrom = Value
         End Set
     End Property
 
@@ -327,7 +326,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentTermTo = m_PermanentTermTo
         End Get
         Set(ByVal Value As String)
-            m_PermanentTermTo = CStr(Value)
+            m_PermanentTermTo = Value
         End Set
     End Property
 
@@ -336,7 +335,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentMaxAmortization = m_PermanentMaxAmortization
         End Get
         Set(ByVal Value As String)
-            m_PermanentMaxAmortization = CStr(Value)
+            m_PermanentMaxAmortization = Value
         End Set
     End Property
 
@@ -345,7 +344,7 @@ Public Class clsAddressBookProfileLenderCommercial
             PermanentIndexes = m_PermanentIndexes
         End Get
         Set(ByVal Value As String)
-            m_PermanentIndexes = CStr(Value)
+            m_PermanentIndexes = Value
         End Set
     End Property
 #End Region
