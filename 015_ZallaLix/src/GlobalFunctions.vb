@@ -76,13 +76,10 @@ Public Module GlobalFunctions
     ''' This "False" or "NULL" is returned when blank or not what would normally be entered by the user. You don't need to default with "False"  )
     ''' </remarks>
     Public Function SqlFormatBooleanValue(ByVal str As String, Optional setblanktonull As Boolean = False) As String
-        Dim result As String
-
         str = Trim(str)
         ' For example, " TRUE " gives "True" and "yes" gives "False". An empty value gives
         ' "False", or "NULL" when setblanktonull is True.
-        result = CStr(IIf(str = vbNullString, IIf(setblanktonull, "NULL", "False"), IIf(str = "1" OrElse LCase(str) = "true", "True", "False")))
-        Return result
+        Return CStr(IIf(str = vbNullString, IIf(setblanktonull, "NULL", "False"), IIf(str = "1" OrElse LCase(str) = "true", "True", "False")))
     End Function
 #End Region
 
@@ -94,11 +91,8 @@ Public Module GlobalFunctions
     ''' (M/d/yyyy a.g. 1/30/1999)
     ''' </summary>
 	Public Function GetDate(Optional ByVal fmt As String = "M/d/yyyy") As String
-		Dim strToday As String
 		' Format applies the current culture, so "/" becomes that culture's date separator.
-		strToday = Format(Today, fmt)
-
-		Return strToday
+		Return Format(Today, fmt)
 	End Function
 
     ''' <summary>
@@ -107,18 +101,12 @@ Public Module GlobalFunctions
     ''' (M/d/yyyy h:mm:ss tt a.g. 1/30/1999 1:05PM)
     ''' </summary>
 	Public Function GetNow(Optional ByVal fmt As String = "M/d/yyyy h:mm:ss tt") As String
-		Dim strNow As String
-		strNow = Format(Now, fmt)
-
-		Return strNow
+		Return Format(Now, fmt)
 	End Function
 
     ''' <summary>Gets the current time</summary>
 	Public Function GetTime(Optional ByVal fmt As String = "h:mm tt") As String
-		Dim strTime As String
-		strTime = Format(Now, fmt)
-
-		Return strTime
+		Return Format(Now, fmt)
 	End Function
 
 #End Region

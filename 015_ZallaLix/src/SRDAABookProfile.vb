@@ -1394,8 +1394,7 @@ Public Class SRDAABookProfile
 		' the matched base branches added.
 		Command.CommandText = SQL
 		FillDataSet(ds, "Profile")
-		Dim d As DataTable = ds.Tables("Profile")
-		Return d
+		Return ds.Tables("Profile")
 	End Function
 #End Region
 

@@ -261,8 +261,7 @@ Public Class SYSATRABase
         AddParameter("@TableName", SqlDbType.VarChar, 100, tablename)
         AddParameter("@ColumnName", SqlDbType.VarChar, 100, columname)
         FillDataTable(dtb)
-        Dim ID As Long = Val(dtb.Rows(0)("NextUC") & "")
-        Return ID
+        Return Val(dtb.Rows(0)("NextUC") & "")
     End Function
     Private Function GetNextUniqueCode_ReserveFromTable(ByVal tablename As String, ByVal columname As String, ByVal minnextuc As Long, Optional ByVal DoNotReserve As Boolean = False) As Long
         'we are calling stored proc with table/column because en every data struture change this will get complex and dynamic sql like structure will be easier to manage
@@ -274,8 +273,7 @@ Public Class SYSATRABase
         AddParameter("@MinNextUC", SqlDbType.Int, 4, minnextuc)
         AddParameter("@DoNotReserve", SqlDbType.Bit, 2, DoNotReserve)
         FillDataTable(dtb)
-        Dim ID As Long = Val(dtb.Rows(0)(0) & "")
-        Return ID
+        Return Val(dtb.Rows(0)(0) & "")
     End Function
 #End Region
 
@@ -406,8 +404,7 @@ Public Class SYSATRABase
     End Function
 
     Private Function GetConnectionString(ByVal server As String, ByVal database As String, ByVal login As String, ByVal password As String) As String
-        Dim ConnectionString As String = "Data Source=" & server & ";Database=" & database & ";User ID=" & login & ";Password=" & password & ";"
-        Return ConnectionString 'this will eventually be the function that returns the serialized connection string
+        Return "Data Source=" & server & ";Database=" & database & ";User ID=" & login & ";Password=" & password & ";" 'this will eventually be the function that returns the serialized connection string
     End Function
 
     Public Function UnpackDatabase() As Boolean

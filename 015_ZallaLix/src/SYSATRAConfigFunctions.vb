@@ -131,8 +131,7 @@ Public Class SYSATRAConfigFunctions
         Dim elem As XmlElement = appSettingsNode.SelectSingleNode(String.Format("//add[@key='{0}']", key))
         If elem Is Nothing Then Return "NOTFOUND"
 
-        Dim strConnect As String = elem.GetAttribute("value")
-        Return strConnect
+        Return elem.GetAttribute("value")
 
     End Function
 

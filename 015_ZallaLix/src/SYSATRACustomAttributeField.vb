@@ -86,9 +86,7 @@ Public Class SYSATRACustomAttributeField
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 
@@ -105,9 +103,7 @@ Public Class SYSATRACustomAttributeField
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 
@@ -194,9 +190,7 @@ Public Class SYSATRACustomAttributeField
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 

@@ -61,9 +61,7 @@ Public Class SYSATRACustomAttributeFieldLookupList
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 
@@ -78,9 +76,7 @@ Public Class SYSATRACustomAttributeFieldLookupList
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 
@@ -124,9 +120,7 @@ Public Class SYSATRACustomAttributeFieldLookupList
 
         ExecuteStoredProcedure()
 
-        Dim success As Boolean = True
-
-        Return success
+        Return True
 
     End Function
 

@@ -87,8 +87,6 @@ Public Class SYSATRADocuments
     End Function
 
     Private Function AddDocument(ByVal doc As clsDocuments) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_SaveDocument"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, SqlFormatNumberValue(doc.DocumentUC, True, -1))
@@ -110,14 +108,11 @@ Public Class SYSATRADocuments
         AddParameter("@DocumentUseType_FK", SqlDbType.Int, 4, SqlFormatNumberValue(doc.DocumentUseType_FK, True, -1))
         AddParameter("@DocumentLocationChosenByUser", SqlDbType.Bit, 2, SqlFormatBooleanValue(doc.DocumentLocationChosenByUser, False))
         ExecuteStoredProcedure()
-        success = True
-        Return success
+        Return True
 
     End Function
 
     Private Function UpdateDocument(ByVal doc As clsDocuments) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_UpdateDocument"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, SqlFormatNumberValue(doc.DocumentUC, True, -1))
@@ -136,8 +131,7 @@ Public Class SYSATRADocuments
         AddParameter("@DocumentUseType_FK", SqlDbType.Int, 4, SqlFormatNumberValue(doc.DocumentUseType_FK, True, -1))
         AddParameter("@DocumentLocationChosenByUser", SqlDbType.Bit, 2, SqlFormatBooleanValue(doc.DocumentLocationChosenByUser, False))
         ExecuteStoredProcedure()
-        success = True
-        Return success
+        Return True
 
     End Function
 
@@ -173,43 +167,34 @@ Public Class SYSATRADocuments
 
 
     Public Function DeleteDocument(ByVal UniqueCode As Long) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_DeleteDocument"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, UniqueCode)
         ExecuteStoredProcedure()
 
-        success = True
-        Return success
+        Return True
 
     End Function
 
 
     Public Function SetDocumentAsMain(ByVal UniqueCode As Long) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_SetDocumentAsMain"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, UniqueCode)
         ExecuteStoredProcedure()
 
-        success = True
-        Return success
+        Return True
 
     End Function
 
 
     Public Function SetDocumentAsNotMain(ByVal UniqueCode As Long) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_SetDocumentAsNotMain"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, UniqueCode)
         ExecuteStoredProcedure()
 
-        success = True
-        Return success
+        Return True
 
     End Function
 
@@ -248,8 +233,6 @@ Public Class SYSATRADocuments
     ''' set up for.
     ''' </summary>
     Public Function SetDocumentAsSetup(ByVal UniqueCode As Long, ByVal DocumentTableUC_FK As Integer, ByVal DocumentRecordUC_FK As Integer) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_SetDocumentAsSetup"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, UniqueCode)
@@ -257,22 +240,18 @@ Public Class SYSATRADocuments
         AddParameter("@DocumentRecordUC_FK", SqlDbType.Int, 4, DocumentRecordUC_FK)
         ExecuteStoredProcedure()
 
-        success = True
-        Return success
+        Return True
 
     End Function
 
 
     Public Function SetDocumentAsNotSetup(ByVal UniqueCode As Long) As Boolean
-        Dim success As Boolean
-
         SQL = "usp_SetDocumentAsNotSetup"
         InitializeCommand()
         AddParameter("@DocumentUC", SqlDbType.Int, 4, UniqueCode)
         ExecuteStoredProcedure()
 
-        success = True
-        Return success
+        Return True
 
     End Function
 

@@ -635,8 +635,6 @@ Public Class SYSATRAReports
     ''' list as SaveReportCriteria, and the two lists and their procedures must change together.
     ''' </summary>
     Public Function UpdateReportCriteria(ByVal ReportCriteria As clsReportCriteria) As Boolean
-        Dim Success As Boolean
-
         SQL = "usp_UpdateReportCriteria"
         InitializeCommand()
         AddParameter("@ReportCriteriaUC", SqlDbType.Int, 4, GlobalFunctions.SqlFormatNumberValue(ReportCriteria.ReportCriteriaUC, True, -1))
@@ -692,9 +690,7 @@ Public Class SYSATRAReports
 
         ExecuteStoredProcedure()
         ' As in SaveReportCriteria, this method never returns False.
-        Success = True
-
-        Return Success
+        Return True
     End Function
 
 
@@ -703,13 +699,11 @@ Public Class SYSATRAReports
     ''' returns.
     ''' </summary>
     Public Function DeleteReportCriteria(ByVal ReportCriteriaUC As Long) As Boolean
-        Dim Success As Boolean
         SQL = "usp_DeleteReportCriteria"
         InitializeCommand()
         AddParameter("@ReportCriteriaUC", SqlDbType.Int, 4, FenriLio.Functions.DataFormat.SqlFormatNumberValue(ReportCriteriaUC, False))
         ExecuteStoredProcedure()
-        Success = True
-        Return Success
+        Return True
     End Function
 
 End Class

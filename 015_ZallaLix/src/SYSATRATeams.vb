@@ -225,8 +225,7 @@ Public Class SYSATRATeams
         InitializeCommand()
         AddParameter("@userID", SqlDbType.VarChar, 100, SqlFormatCharValue(userID))
         FillDataTable(dt)
-        Dim table As DataTable = dt
-        Return table
+        Return dt
     End Function
     Public Function GetTeamsThatIAmAdminOver(ByVal userID As String) As DataTable
         ' ********************************************************************************
@@ -238,8 +237,7 @@ Public Class SYSATRATeams
         InitializeCommand()
         AddParameter("@userID", SqlDbType.VarChar, 100, SqlFormatCharValue(userID))
         FillDataTable(dt)
-        Dim table As DataTable = dt
-        Return table
+        Return dt
     End Function
 
     Public Function GetMembersofTeamsThatIAmAdminOver(ByVal userID As String) As DataTable
@@ -252,8 +250,7 @@ Public Class SYSATRATeams
         InitializeCommand()
         AddParameter("@userID", SqlDbType.VarChar, 100, SqlFormatCharValue(userID))
         FillDataTable(dt)
-        Dim table As DataTable = dt
-        Return table
+        Return dt
     End Function
 
 
@@ -293,8 +290,7 @@ Public Class SYSATRATeams
         InitializeCommand()
         AddParameter("@teamuc", SqlDbType.Int, 4, SqlFormatNumberValue(CType(teamuc, String), True, -1))
         FillDataTable(dt)
-        Dim table As DataTable = dt
-        Return table
+        Return dt
     End Function
     ''' <summary>
     ''' Stores the given team code against the user in the user table.

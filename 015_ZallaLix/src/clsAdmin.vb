@@ -370,13 +370,10 @@ Public Class clsAdmin
         ''' </summary>
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminDealStatusAndApprovalSettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminDealStatusAndApprovalSettings(Me)
         End Function
 
         ''' <summary>
@@ -652,13 +649,10 @@ Public Class clsAdmin
 
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminDealSettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminDealSettings(Me)
         End Function
 
         Public Function GetSettingsFromDb() As Boolean
@@ -715,13 +709,10 @@ Public Class clsAdmin
 
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminCompanySettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminCompanySettings(Me)
         End Function
 
         Public Function GetSettingsFromDb() As Boolean
@@ -773,13 +764,10 @@ Public Class clsAdmin
 
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminPropertySettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminPropertySettings(Me)
         End Function
 
         Public Function GetSettingsFromDb() As Boolean
@@ -828,13 +816,10 @@ Public Class clsAdmin
 
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminDocumentSettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminDocumentSettings(Me)
         End Function
 
         Public Function GetSettingsFromDb() As Boolean
@@ -893,14 +878,11 @@ Public Class clsAdmin
 
         Public Function SaveSettingsToDb() As Boolean
             Dim da As SYSATRAAdmin
-            Dim blnReturn As Boolean
 
 
             da = New SYSATRAAdmin("TalneVio LLC", "TalneVio")
 
-            blnReturn = da.UpdateAdminTeamSettings(Me)
-
-            Return blnReturn
+            Return da.UpdateAdminTeamSettings(Me)
         End Function
 
         Public Function GetSettingsFromDb() As Boolean
