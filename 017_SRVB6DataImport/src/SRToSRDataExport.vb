@@ -443,15 +443,12 @@ Partial Public Class SRToSRDataExport
 
     Private Function GetNewUC(ByVal tableuc As Long, ByVal oldrecorduc As Long) As String
         Dim sql As String
-        Dim newrecorduc As String
 
         sql = "SELECT NewRecordUC_FK FROM tblSRImportUCMaps WHERE SRImportUC_FK=" & srimportuc & " AND TableUC_FK=" & tableuc & " AND OldRecordUC_FK=" & oldrecorduc
 
         ' Returns the new number as text, or an empty result when no map row exists for this old
         ' record.
-        newrecorduc = GetDataFromSql(sql, spec.newconfiginfo)
-
-        Return newrecorduc
+        Return GetDataFromSql(sql, spec.newconfiginfo)
     End Function
 
     Private Sub SaveNewUC(ByVal tableuc As Long, ByVal oldrecorduc As Long, ByVal newrecorduc As Long)
