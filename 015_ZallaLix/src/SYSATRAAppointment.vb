@@ -50,8 +50,6 @@ Public Class SYSATRAAppointment
 
     Public Function SaveAppointment(ByVal Appointment As clsAppointment, Optional ByVal SaveRelateds As Boolean = False) As Boolean
 
-        Dim blnSuccess As Boolean = False
-
         SQL = "usp_SaveAppointment"
 
         InitializeCommand()
@@ -91,14 +89,11 @@ Public Class SYSATRAAppointment
         End If
 
         ' True is returned on every path that returns, so the result never reports a failure.
-        blnSuccess = True
-        Return blnSuccess
+        Return True
 
     End Function
 
     Public Function UpdateAppointment(ByVal Appointment As clsAppointment, Optional ByVal SaveRelateds As Boolean = False) As Boolean
-
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointment"
 
@@ -131,8 +126,7 @@ Public Class SYSATRAAppointment
 
         End If
 
-        blnSuccess = True
-        Return blnSuccess
+        Return True
 
     End Function
 
@@ -142,7 +136,6 @@ Public Class SYSATRAAppointment
     ''' </summary>
     Public Function UpdateAppointment(ByVal AppointmentsUC As Integer, ByVal AppointmentLayout As String, ByVal CurrentUserID As String) As Boolean
         'Updates just the layout field
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointmentLayout"
         InitializeCommand()
@@ -159,15 +152,12 @@ Public Class SYSATRAAppointment
         AddParameter("@UserID_FK", SqlDbType.VarChar, 20, CurrentUserID)
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-
-        Return blnSuccess
+        Return True
 
     End Function
 
     Public Function UpdateAppointmentDismissReminder(ByVal AppointmentsUC As Integer, ByVal UserID As String, ByVal AppointmentLayout As String) As Boolean
         'Used by web client only
-        Dim blnSuccess As Boolean = False
         SQL = "usp_UpdateAppointmentLayoutDismissReminder"
         InitializeCommand()
         AddParameter("@AppointmentUC", SqlDbType.Int, 4, AppointmentsUC)
@@ -180,9 +170,7 @@ Public Class SYSATRAAppointment
         AddParameter("@UserID_FK", SqlDbType.VarChar, 20, UserID)
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-
-        Return blnSuccess
+        Return True
 
     End Function
 
@@ -191,7 +179,6 @@ Public Class SYSATRAAppointment
     ''' not touched by this method.
     ''' </summary>
     Public Function DeleteAppointment(ByVal AppointmentsUC As Integer, ByVal UserID As String) As Boolean
-        Dim blnSuccess As Boolean = False
 
         'Delete relateds
         DeleteAppointmentRelatedContacts(AppointmentsUC)
@@ -205,8 +192,7 @@ Public Class SYSATRAAppointment
 
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-        Return blnSuccess
+        Return True
     End Function
 
     ''' <summary>
@@ -499,7 +485,6 @@ Public Class SYSATRAAppointment
     Public Function UpdateAppointmentSynchFlag(ByVal AppointmentsUC As Integer)
 
         '*** NOTE: This should not be used from now on (4/12/2011) - Apts can no longer be synched in general
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointmentAlreadySynched"
         InitializeCommand()
@@ -507,34 +492,28 @@ Public Class SYSATRAAppointment
         AddParameter("@AppointmentsUC", SqlDbType.Int, 4, AppointmentsUC)
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-        Return blnSuccess
+        Return True
 
     End Function
 
     Public Function UpdateAppointmentsSynchFlag()
 
         '*** NOTE: This should not be used from now on (4/12/2011) - Apts can no longer be synched in general
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointmentsResetSynchedFlag"
         InitializeCommand()
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-        Return blnSuccess
+        Return True
     End Function
     Public Function UpdateAppointmentSavedInOutlookFlag(ByVal AppointmentsUC As Integer) As Boolean
-
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointmentSavedInOutlook"
         InitializeCommand()
         AddParameter("@AppointmentsUC", SqlDbType.Int, 4, AppointmentsUC)
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-        Return blnSuccess
+        Return True
     End Function
 
     ''' <summary>
@@ -543,7 +522,6 @@ Public Class SYSATRAAppointment
     Public Function UpdateAppointmentEmailReminder(ByVal AppointmentsUC As Integer, ByVal PopUpEnabled As Boolean, ByVal UserID_FK As String) As Boolean
         'No longer sent email, just updates ReminderPopuup
         'gets called when a user opens an appointment
-        Dim blnSuccess As Boolean = False
 
         SQL = "usp_UpdateAppointmentEmailReminder"
         InitializeCommand()
@@ -561,9 +539,7 @@ Public Class SYSATRAAppointment
 
         ExecuteStoredProcedure()
 
-        blnSuccess = True
-
-        Return blnSuccess
+        Return True
 
     End Function
 
