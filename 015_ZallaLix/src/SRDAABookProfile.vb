@@ -221,23 +221,23 @@ Public Class SRDAABookProfile
 			Dim bbr As clsAddressBookProfileBuyerResidential = CType(profile, clsAddressBookProfileBuyerResidential)
 			FillABookProfileSpecificInfo(bbr)
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorCommercial Then
-			Dim bbc As clsAddressBookProfileInvestorCommercial = CType(profile, clsAddressBookProfileInvestorCommercial)
-			FillABookProfileSpecificInfo(bbc)
+			Dim ic As clsAddressBookProfileInvestorCommercial = CType(profile, clsAddressBookProfileInvestorCommercial)
+			FillABookProfileSpecificInfo(ic)
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorResidential Then
-			Dim bbr As clsAddressBookProfileInvestorResidential = CType(profile, clsAddressBookProfileInvestorResidential)
-			FillABookProfileSpecificInfo(bbr)
+			Dim ir As clsAddressBookProfileInvestorResidential = CType(profile, clsAddressBookProfileInvestorResidential)
+			FillABookProfileSpecificInfo(ir)
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderCommercial Then
-			Dim bbc As clsAddressBookProfileLenderCommercial = CType(profile, clsAddressBookProfileLenderCommercial)
-			FillABookProfileSpecificInfo(bbc)
+			Dim lc As clsAddressBookProfileLenderCommercial = CType(profile, clsAddressBookProfileLenderCommercial)
+			FillABookProfileSpecificInfo(lc)
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderResidential Then
-			Dim bbc As clsAddressBookProfileLenderResidential = CType(profile, clsAddressBookProfileLenderResidential)
-			FillABookProfileSpecificInfo(bbc)
+			Dim lr As clsAddressBookProfileLenderResidential = CType(profile, clsAddressBookProfileLenderResidential)
+			FillABookProfileSpecificInfo(lr)
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantCommercial Then
-			Dim bbc As clsAddressBookProfileTenantCommercial = CType(profile, clsAddressBookProfileTenantCommercial)
-			FillABookProfileSpecificInfo(bbc)
+			Dim tc As clsAddressBookProfileTenantCommercial = CType(profile, clsAddressBookProfileTenantCommercial)
+			FillABookProfileSpecificInfo(tc)
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantResidential Then
-			Dim bbc As clsAddressBookProfileTenantResidential = CType(profile, clsAddressBookProfileTenantResidential)
-			FillABookProfileSpecificInfo(bbc)
+			Dim tr As clsAddressBookProfileTenantResidential = CType(profile, clsAddressBookProfileTenantResidential)
+			FillABookProfileSpecificInfo(tr)
 		End If
 	End Sub
 
@@ -311,23 +311,23 @@ Public Class SRDAABookProfile
 			Dim bbr As clsAddressBookProfileBuyerResidential = CType(profile, clsAddressBookProfileBuyerResidential)
 			SaveABookProfileSpecificInfo(bbr)
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorCommercial Then
-			Dim bbc As clsAddressBookProfileInvestorCommercial = CType(profile, clsAddressBookProfileInvestorCommercial)
-			SaveABookProfileSpecificInfo(bbc)
+			Dim ic As clsAddressBookProfileInvestorCommercial = CType(profile, clsAddressBookProfileInvestorCommercial)
+			SaveABookProfileSpecificInfo(ic)
 		ElseIf TypeOf profile Is clsAddressBookProfileInvestorResidential Then
-			Dim bbr As clsAddressBookProfileInvestorResidential = CType(profile, clsAddressBookProfileInvestorResidential)
-			SaveABookProfileSpecificInfo(bbr)
+			Dim ir As clsAddressBookProfileInvestorResidential = CType(profile, clsAddressBookProfileInvestorResidential)
+			SaveABookProfileSpecificInfo(ir)
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderCommercial Then
-			Dim bbc As clsAddressBookProfileLenderCommercial = CType(profile, clsAddressBookProfileLenderCommercial)
-			SaveABookProfileSpecificInfo(bbc)
+			Dim lc As clsAddressBookProfileLenderCommercial = CType(profile, clsAddressBookProfileLenderCommercial)
+			SaveABookProfileSpecificInfo(lc)
 		ElseIf TypeOf profile Is clsAddressBookProfileLenderResidential Then
-			Dim bbc As clsAddressBookProfileLenderResidential = CType(profile, clsAddressBookProfileLenderResidential)
-			SaveABookProfileSpecificInfo(bbc)
+			Dim lr As clsAddressBookProfileLenderResidential = CType(profile, clsAddressBookProfileLenderResidential)
+			SaveABookProfileSpecificInfo(lr)
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantCommercial Then
-			Dim bbc As clsAddressBookProfileTenantCommercial = CType(profile, clsAddressBookProfileTenantCommercial)
-			SaveABookProfileSpecificInfo(bbc)
+			Dim tc As clsAddressBookProfileTenantCommercial = CType(profile, clsAddressBookProfileTenantCommercial)
+			SaveABookProfileSpecificInfo(tc)
 		ElseIf TypeOf profile Is clsAddressBookProfileTenantResidential Then
-			Dim bbc As clsAddressBookProfileTenantResidential = CType(profile, clsAddressBookProfileTenantResidential)
-			SaveABookProfileSpecificInfo(bbc)
+			Dim tr As clsAddressBookProfileTenantResidential = CType(profile, clsAddressBookProfileTenantResidential)
+			SaveABookProfileSpecificInfo(tr)
 		End If
 	End Sub
 
