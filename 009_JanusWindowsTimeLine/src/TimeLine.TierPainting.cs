@@ -218,12 +218,12 @@ namespace Janus.Windows.TimeLine
 			}
 		}
 		/// <summary>
-		/// Numbers System.DayOfWeek 1 to 7 with Sunday as 1, matching b so the two can be
-		/// subtracted.
+		/// Numbers System.DayOfWeek 1 to 7 with Sunday as 1, matching the overload for the TimeLine's
+		/// DayOfWeek so the two can be subtracted.
 		/// </summary>
-		private int a(System.DayOfWeek A0)
+		private int GetDayNumber(System.DayOfWeek day)
 		{
-			System.DayOfWeek dayOfWeek = A0;
+			System.DayOfWeek dayOfWeek = day;
 			switch (dayOfWeek)
 			{
 			case System.DayOfWeek.Monday:
@@ -259,9 +259,9 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Any value outside the seven days falls back to the current culture's first day of week.
 		/// </summary>
-		private System.DayOfWeek a(DayOfWeek A0)
+		private System.DayOfWeek ToSystemDayOfWeek(DayOfWeek day)
 		{
-			DayOfWeek dayOfWeek = A0;
+			DayOfWeek dayOfWeek = day;
 			switch (dayOfWeek)
 			{
 			case DayOfWeek.Monday:
@@ -301,9 +301,9 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Sunday and any undefined value both give 1.
 		/// </summary>
-		private int b(DayOfWeek A0)
+		private int GetDayNumber(DayOfWeek day)
 		{
-			DayOfWeek dayOfWeek = A0;
+			DayOfWeek dayOfWeek = day;
 			switch (dayOfWeek)
 			{
 			case DayOfWeek.Sunday:
@@ -343,13 +343,13 @@ namespace Janus.Windows.TimeLine
 		}
 		/// <summary>
 		/// Returns the date, at midnight, of the most recent week start (per FirstDayOfWeek) on or
-		/// before A0. With Sunday as 1, a Wednesday (4) and a Monday week start (2) go back 2 days;
+		/// before date. With Sunday as 1, a Wednesday (4) and a Monday week start (2) go back 2 days;
 		/// a Sunday (1) with a Monday start goes back 7 - (2 - 1) = 6 days, to the previous Monday.
 		/// </summary>
-		private System.DateTime c(System.DateTime A0)
+		private System.DateTime GetWeekStart(System.DateTime date)
 		{
-			int dayNumber = this.a(A0.DayOfWeek);
-			int weekStartNumber = this.b(this.firstDayOfWeek);
+			int dayNumber = this.GetDayNumber(date.DayOfWeek);
+			int weekStartNumber = this.GetDayNumber(this.firstDayOfWeek);
 			int daysBack = 7;
 			if (dayNumber > weekStartNumber)
 			{
@@ -363,7 +363,7 @@ namespace Janus.Windows.TimeLine
 			{
 				daysBack = 7 - (weekStartNumber - dayNumber);
 			}
-			return A0.Subtract(new System.TimeSpan(daysBack, 0, 0, 0)).Date;
+			return date.Subtract(new System.TimeSpan(daysBack, 0, 0, 0)).Date;
 		}
 
 		internal void DrawUpperTierLabels(System.Drawing.Graphics graphics, Timescale timescale, System.DateTime dateTime, System.Drawing.Rectangle rectangle, System.Drawing.StringFormat format, TimeLineFormatStyle formatStyle, bool showWeeks, bool drawNewTimes, float colWidth)
@@ -913,13 +913,13 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// CustomFormat, when not empty, overrides the built-in format for every interval.
 		/// </summary>
-		private string GetUpperTierFormat(Timescale A0)
+		private string GetUpperTierFormat(Timescale timescale)
 		{
-			if (A0.CustomFormat.Length > 0)
+			if (timescale.CustomFormat.Length > 0)
 			{
-				return A0.CustomFormat;
+				return timescale.CustomFormat;
 			}
-			switch (A0.Interval)
+			switch (timescale.Interval)
 			{
 			case TimeLineInterval.Second:
 			{
