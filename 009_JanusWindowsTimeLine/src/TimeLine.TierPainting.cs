@@ -800,7 +800,7 @@ namespace Janus.Windows.TimeLine
 		/// <summary>
 		/// Paints the lower tier; a zero-sized rectangle draws nothing.
 		/// </summary>
-		internal void PaintLowerTier(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, Rectangle clipRectangle, bool drawNewTimes)
+		internal void PaintLowerTier(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalWidth, Rectangle clipRectangle, bool drawNewTimes)
 		{
 			if ((rectangle.Height == 0) || (rectangle.Width == 0))
 			{
@@ -870,7 +870,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 			// Labels and ticks come after the fills so they are not covered.
-			this.DrawLowerTierLabels(graphics, startDateTime, rectangle, colWidth, intervalSeconds, themed, formatStyle);
+			this.DrawLowerTierLabels(graphics, startDateTime, rectangle, colWidth, intervalWidth, themed, formatStyle);
 			if (themed)
 			{
 				// Themed mode adds a light line along the top edge.
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 		}
-		internal void DrawLowerTierLabels(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalSeconds, bool drawNewTimes, TimeLineFormatStyle formatStyle)
+		internal void DrawLowerTierLabels(Graphics graphics, DateTime startDateTime, Rectangle rectangle, float colWidth, int intervalWidth, bool themed, TimeLineFormatStyle formatStyle)
 		{
 			Brush brush = formatStyle.GetForeColorBrush(this.ForeColor);
 			StringFormat format = new StringFormat();
@@ -1023,13 +1023,13 @@ namespace Janus.Windows.TimeLine
 			format.LineAlignment = StringAlignment.Far;
 			format.Alignment = StringAlignment.Near;
 			DateTimeFormatInfo info = DateTimeFormatInfo.CurrentInfo;
-			RectangleF labelBounds = new RectangleF(colWidth, rectangle.Top + 2, (float) intervalSeconds, rectangle.Height - 10);
+			RectangleF labelBounds = new RectangleF(colWidth, rectangle.Top + 2, (float) intervalWidth, rectangle.Height - 10);
 			int x = (int) colWidth;
 			System.Drawing.Font font = this.BottomTier.Font;
 			int count = this.BottomTier.Count;
 			Pen pen = null;
 			VisualStyle style = this.GetVisualStyle(ThemedArea.LowerTierScale);
-			if (drawNewTimes)
+			if (themed)
 			{
 				pen = this.dragHelper.GetTabColorPen(style);
 			}
@@ -1086,9 +1086,9 @@ namespace Janus.Windows.TimeLine
                 {
                     time = time.AddSeconds(this.secondsPerPixel);
                 }
-				// intervalSeconds is added to the x position, so it is the pixel step between
-				// ticks, as is colWidth at 940 for the first x.
-				x = x + intervalSeconds;
+				// intervalWidth is added to the x position, so it is the pixel step between
+				// ticks, as colWidth is the first x.
+				x = x + intervalWidth;
 				labelBounds.X = x;
 			}
 			graphics.DrawLine(pen, rectangle.Left, rectangle.Bottom - 1, rectangle.Right - 1, rectangle.Bottom - 1);
