@@ -142,7 +142,7 @@ namespace Janus.Windows.TimeLine
 		/// tier the band's height is BottomTier.a(); with more tiers it ends at the bottom edge of
 		/// MiddleTier.a().
 		/// </summary>
-		private bool c( int x, int y )
+		private bool IsInUpperTiers( int x, int y )
 		{
 			Rectangle r = new Rectangle( ClientRectangle.Left, ClientRectangle.Top
 				, ClientRectangle.Width , 0 );
@@ -407,7 +407,7 @@ namespace Janus.Windows.TimeLine
 		/// Same unit arithmetic as GetDateTimeAtX(int), but counted from date, so units need not come from a
 		/// pixel offset.
 		/// </summary>
-		private DateTime a( DateTime date, float units )
+		private DateTime AddBottomTierUnits( DateTime date, float units )
 		{ 
 			if ( BottomTier.Interval == TimeLineInterval.Year )
 			{
