@@ -64,8 +64,8 @@ namespace Janus.Windows.TimeLine
 		#region Internal Methods
 
 		/// <summary>
-		/// Rebuilds the selection for the zone returned by a(focusZone). The scale zones pass firstDate with
-		/// that tier's Interval and Count to b, and the items zone picks a row. base.Invalidate
+		/// Rebuilds the selection for the zone returned by GetNextZone(focusZone). The scale zones pass firstDate with
+		/// that tier's Interval and Count to Floor, and the items zone picks a row. base.Invalidate
 		/// runs at the end, except on the early return below.
 		/// </summary>
 		private void FocusNextZone()
@@ -93,8 +93,8 @@ namespace Janus.Windows.TimeLine
 				rangeAnchor = DateTime.MinValue;
 				mouseIsDown = false;
 
-				// Rows are walked only when groups has entries and topRow is set. With groups empty, topRow.b()
-				// is passed to b with -1 instead.
+				// Rows are walked only when groups has entries and topRow is set. With groups empty, topRow.NodeIndex
+				// is passed to FindNextItem with -1 instead.
 				if ( groups.Count > 0 && topRow != null )
 				{
 					RowInfo row = topRow;
@@ -111,7 +111,7 @@ namespace Janus.Windows.TimeLine
 							return;
 						}
 
-						// When row.b() is less than base.VScroll.Value, base.VScroll.Value is set to row.b().
+						// When row.NodeIndex is less than base.VScroll.Value, base.VScroll.Value is set to row.NodeIndex.
 						if ( row.NodeIndex < base.VScroll.Value )
 						{
 							base.VScroll.Value = row.NodeIndex;
@@ -139,8 +139,8 @@ namespace Janus.Windows.TimeLine
 		
 		/// <summary>
 		/// True when (x, y) lies in a band spanning the full client width from its top. With one
-		/// tier the band's height is BottomTier.a(); with more tiers it ends at the bottom edge of
-		/// MiddleTier.a().
+		/// tier the band's height is BottomTier.Height; with more tiers it ends at the bottom edge of
+		/// MiddleTier.Bounds.
 		/// </summary>
 		private bool IsInUpperTiers( int x, int y )
 		{
@@ -496,7 +496,7 @@ namespace Janus.Windows.TimeLine
 			set
 			{
 				// Only Start and End are compared, so a value with the same bounds is ignored and
-				// nothing repaints. On a change, only the BottomTier.a() area is invalidated.
+				// nothing repaints. On a change, only the BottomTier.Bounds area is invalidated.
 				if ( selectedRange.Start != value.Start || selectedRange.End != value.End )
 				{
 					selectedRange = value;
@@ -648,9 +648,9 @@ namespace Janus.Windows.TimeLine
 					{
 						if ( r.Group.Index == row.GroupIndex )
 						{
-							// A group row qualifies when its Group.Index equals row.c() and
-							// Utilities.CompareForGrouping reports its Value equal to row.a().b(). Every such row is
-							// passed to a, so several can be added in one call.
+							// A group row qualifies when its Group.Index equals row.GroupIndex and
+							// Utilities.CompareForGrouping reports its Value equal to row.Node.Item. Every such row is
+							// passed to selectedItems.Add, so several can be added in one call.
 							if ( Utilities.CompareForGrouping( r.Value, row.Node.Item, null, true ) == 0 )
 							{
 								r.ParentInfo = row;
@@ -663,7 +663,7 @@ namespace Janus.Windows.TimeLine
 				}
 			}
 
-			// When the row already has a group row in selectedItems, row.a() is true and selectedItems holds exactly
+			// When the row already has a group row in selectedItems, row.IsSelected is true and selectedItems holds exactly
 			// one entry, the method returns without clearing selectedItems.
 			if ( selectedGroup != null )
 			{
@@ -710,7 +710,7 @@ namespace Janus.Windows.TimeLine
 			}
 
 			// With item selected and exactly one entry in selectedItems, the selection is kept as it is, and
-			// p(item) is called only when AllowEdit is true.
+			// InPlaceEditItem is set to item only when AllowEdit is true.
 			if ( item.Selected )
 			{
 				if ( selectedItems.Count == 1 )
@@ -728,7 +728,7 @@ namespace Janus.Windows.TimeLine
 			{
 				selectedItems.Clear();
 			}
-			// selectedItems is emptied before a(item), so earlier entries are dropped.
+			// selectedItems is emptied before selectedItems.Add(item), so earlier entries are dropped.
 			selectedItems.Add( item );
 			base.Invalidate();
 		} 
@@ -739,7 +739,7 @@ namespace Janus.Windows.TimeLine
 
 		protected override void OnDoubleClick( EventArgs e )
 		{
-			// When ad() returns non-null, p(null) runs before the row under the cursor is
+			// When InPlaceEditItem is non-null, it is set to null before the row under the cursor is
 			// hit-tested.
 			if ( InPlaceEditItem != null )
 			{
@@ -753,7 +753,7 @@ namespace Janus.Windows.TimeLine
 			{
 				if ( row.RowType == RowType.Group || row.GroupRow != null )
 				{
-					// Double-clicks inside row.c() are ignored here; base.OnDoubleClick still runs
+					// Double-clicks inside row.GroupRowRectangle are ignored here; base.OnDoubleClick still runs
 					// at the end.
 					if ( !row.GroupRowRectangle.Contains( pt.X, pt.Y ) )
 					{
@@ -761,8 +761,8 @@ namespace Janus.Windows.TimeLine
 						{
 							if ( AllowExpandRowHeader )
 							{
-								// The header starts GroupIndent times row.c() from the left. For
-								// example, an indent of 20 and row.c() of 2 give Left + 40, and
+								// The header starts GroupIndent times row.GroupIndex from the left. For
+								// example, an indent of 20 and row.GroupIndex of 2 give Left + 40, and
 								// only points strictly between that and that plus RowHeaderWidth
 								// count.
 								int left = ClientRectangle.Left + groupIndent * row.GroupIndex;
@@ -775,7 +775,7 @@ namespace Janus.Windows.TimeLine
 						}
 						else
 						{
-							// t() and H() run after the toggle and before the repaint.
+							// FormatGroupRowList() and LayoutItems() run after the toggle and before the repaint.
 							row.Node.Expanded = !row.Expanded;
 
 							FormatGroupRowList();

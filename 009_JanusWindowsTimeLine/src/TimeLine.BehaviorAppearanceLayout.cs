@@ -200,7 +200,7 @@ namespace Janus.Windows.TimeLine
                 writer.AddValue(global::b.a("ᒯᓘᓛᓌᓎᒭᓛᓘᓙᒸᓗᒲᓗᓝᓎᓛᓟᓊᓕᓜ"), this.forceDropOnIntervals);
             if (this.timescaleTiers != Janus.Windows.TimeLine.TimescaleTiers.TwoTiers)
                 writer.AddValue(global::b.a("ᒽᓒᓖᓎᓜᓌᓊᓕᓎᒽᓒᓎᓛᓜ"), this.timescaleTiers);
-            // A timescale is written only when its ary returns true. Otherwise loading rebuilds it
+            // A timescale is written only when its ShouldSerialize returns true. Otherwise loading rebuilds it
             // from the constructor defaults.
             if (this.bottomTier.ShouldSerialize() != false)
                 writer.AddValue(global::b.a("ᒫᓘᓝᓝᓘᓖᒽᓒᓎᓛ"), this.bottomTier);

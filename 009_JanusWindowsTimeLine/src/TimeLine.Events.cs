@@ -67,7 +67,7 @@ namespace Janus.Windows.TimeLine
                     if (dataSourceChanged || dataMemberChanged || force)
                     {
                         // SetListManager rewires events only for a different manager. With the
-                        // same manager and force set, x() rebuilds without touching the event
+                        // same manager and force set, InitSource() rebuilds without touching the event
                         // subscriptions.
                         if (GetListManager() != this.currencyManager)
                         {
@@ -109,7 +109,7 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Styles are updated before K() runs.
+        /// Styles are updated before RebuildRows() runs.
         /// </summary>
         internal override void OnAreaStyleChanged(EventArgs e)
         {
@@ -129,7 +129,7 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Border is left to the base class and followed by K(). Other areas get their theme from
+        /// Border is left to the base class and followed by RebuildRows(). Other areas get their theme from
         /// GetVisualStyle(invalidArea), and areas with no case here are only repainted.
         /// </summary>
         internal override void InvalidateAreasStyle(ThemedArea invalidArea)
@@ -309,7 +309,7 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Writes an item's values, and the layout's field values, back into its list row at ajl.
+        /// Writes an item's values, and the layout's field values, back into its list row at ownerIndex.
         /// When the row supports IEditableObject, BeginEdit and EndEdit wrap the writes so they
         /// commit together.
         /// </summary>
@@ -399,7 +399,7 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// Order matters here. Events are unwired from the old manager before this.listManager changes, because
-        /// UnwireListEvents picks the event by the type of this.listManager.List. Events are wired only after x()
+        /// UnwireListEvents picks the event by the type of this.listManager.List. Events are wired only after InitSource()
         /// runs, so list changes raised during it are not handled.
         /// </summary>
         internal void SetListManager(CurrencyManager listManager)
@@ -1018,7 +1018,7 @@ namespace Janus.Windows.TimeLine
             if (this.listManager != null)
             {
                 // While handleItemDeleted is false, List_ListChanged ignores the ItemDeleted raised by RemoveAt.
-                // The row is removed here instead, looked up by the list index held in ajl.
+                // The row is removed here instead, looked up by the list index held in ownerIndex.
                 handleItemDeleted = false;
                 this.listManager.RemoveAt(item.ownerIndex);
                 if (rowCache != null)
@@ -1101,7 +1101,7 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Looks the row up by ajm, not ajl. handleItemChanged stays false meanwhile, so list ItemChanged events
+        /// Looks the row up by indexInCollection, not ownerIndex. handleItemChanged stays false meanwhile, so list ItemChanged events
         /// and Refetch are ignored until this ends.
         /// </summary>
         private void RefreshItemRow(TimeLineItem item)
@@ -1142,8 +1142,8 @@ namespace Janus.Windows.TimeLine
                 return;
             }
             RowNode row = rowCache.FindByIndex(index);
-            // A row is refreshed when apw() is false or when there are no groups. Without groups
-            // it goes back through c, and with groups through d, as in AddItemRow.
+            // A row is refreshed when FitsParentGroup() is false or when there are no groups. Without groups
+            // it goes back through Children.Add, and with groups through Children.AddItem, as in AddItemRow.
             if (row != null && (!row.FitsParentGroup() || groups.Count <= 0))
             {
                 row.RemoveFromParent();
@@ -1200,7 +1200,7 @@ namespace Janus.Windows.TimeLine
 
         /// <summary>
         /// An index of -1 from CurrencyManager.ItemChanged stands for a change to the whole list.
-        /// Both item collections are cleared and then rebuilt by x().
+        /// Both item collections are cleared and then rebuilt by InitSource().
         /// </summary>
         private void HandleListItemChanged(int index)
         {
@@ -1302,7 +1302,7 @@ namespace Janus.Windows.TimeLine
                     {
                         try
                         {
-                            // The item is read at NewIndex before layoutItems.a(e.NewIndex) drops that
+                            // The item is read at NewIndex before layoutItems.InnerRemove(e.NewIndex) drops that
                             // slot; after that, the index may belong to another item.
                             TimeLineItem deletedItem = layoutItems[e.NewIndex];
                             if (rowCache != null)
@@ -1317,7 +1317,7 @@ namespace Janus.Windows.TimeLine
                             }
                             this.items.InnerRemove(deletedItem);
                             layoutItems.InnerRemove(e.NewIndex);
-                            // An index of -1 leaves the removed item with no list position. ajl is
+                            // An index of -1 leaves the removed item with no list position. ownerIndex is
                             // the index that UpdateItemFromLayout and RemoveItemFromDataSource use
                             // into the list.
                             deletedItem.indexInCollection = -1;
@@ -1341,7 +1341,7 @@ namespace Janus.Windows.TimeLine
         }
 
         /// <summary>
-        /// Does nothing until rootRow is set. The Graphics is disposed before t() and Q() run.
+        /// Does nothing until rootRow is set. The Graphics is disposed before FormatGroupRowList() and InvalidateLayout() run.
         /// </summary>
         internal void RebuildRowLayout()
         {

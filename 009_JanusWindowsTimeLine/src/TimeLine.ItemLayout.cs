@@ -895,7 +895,7 @@ namespace Janus.Windows.TimeLine
 		{
 			if (timescaleTiers == TimescaleTiers.ThreeTiers)
 			{
-				// Hidden tiers get height 0, so the sum passed to base.a counts only visible
+				// Hidden tiers get height 0, so the sum passed to base.Margin counts only visible
 				// tiers.
 				TopTier.Height = (int)topTier.Font.GetHeight(g) + 14;
 				// topTierCharWidth is measured from the top tier with three tiers and from the middle tier with

@@ -117,7 +117,7 @@ namespace Janus.Windows.TimeLine
 			get { return firstDate; }
 			set
 			{
-				// Clamps the value into the range minDate..abu before anything else, so an
+				// Clamps the value into the range minDate..maxDate before anything else, so an
 				// out-of-range assignment is moved to the nearest bound rather than rejected.
 				if (value < minDate)
 				{

@@ -95,8 +95,8 @@ namespace Janus.Windows.TimeLine
 
 		internal void InvalidateLayout()
 		{
-			// measuresPending requests the layout pass (b), and itemsLayoutPending, set by InvalidateItems, requests the item
-			// pass (c).
+			// measuresPending requests the layout pass (CalculateChunks), and itemsLayoutPending, set by InvalidateItems, requests the item
+			// pass (DrawTimeline).
 			this.measuresPending = true;
 			this.InvalidateItems();
 		}
@@ -541,7 +541,7 @@ namespace Janus.Windows.TimeLine
 					if (this.itemEditor != null)
 					{
 						// itemEditor moves in both branches. It is hidden only when its new top lies
-						// below the client bottom or above base.h().
+						// below the client bottom or above base.Margin.
 						if (this.itemEditor.Top + offset > this.ClientRectangle.Bottom || this.itemEditor.Top + offset < base.Margin)
 						{
 							this.itemEditor.Visible = false;
@@ -576,7 +576,7 @@ namespace Janus.Windows.TimeLine
 		protected internal override void OnScrollFindNext(EventArgs e)
 		{
 			// The last selectedItems entry with a group row is used. The loop stops early at one whose
-			// a().a().a().a() is null.
+			// GetGroupDescriptorNode().ParentNode.Children.Group is null.
 			TimeLineGroupRow groupRow = null;
 			for (int i = this.selectedItems.Count - 1; i >= 0; i--)
 			{
@@ -596,7 +596,7 @@ namespace Janus.Windows.TimeLine
 			if (groupRow != null)
 			{
 				// When that chain ends in null, the node's own children are searched. Otherwise
-				// rowCache is searched for entries where a(currentItem) is true.
+				// rowCache is searched for entries where IsDescendant(currentItem) is true.
 				if (groupRow.GetGroupDescriptorNode().ParentNode.Children.Group == null)
 				{
 					items = groupRow.GetGroupDescriptorNode().ParentNode.Children;
@@ -726,7 +726,7 @@ namespace Janus.Windows.TimeLine
 						if (dateVisibleFirst >= itemTemp.StartTime)
 						{
 							// An item starting exactly at dateVisibleFirst is skipped if it is the
-							// firstIndex item or its d() is at or past lastIndex.
+							// firstIndex item or its Lane is at or past lastIndex.
 							if (!(dateVisibleFirst == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.Lane >= lastIndex)))
 							{
 								if (nextItem == null || nextItem.Record.StartTime < itemTemp.StartTime)
@@ -743,7 +743,7 @@ namespace Janus.Windows.TimeLine
 					this.focusedItem = nextItem.Record;
 					this.SelectItem(this.focusedItem);
 					this.ScrollIntoView(nextItem);
-					// Update processes the pending paint before akf's location is read for the
+					// Update processes the pending paint before focusedItem's location is read for the
 					// area lookup.
 					this.Update();
 					this.focusedRow = this.GetAreaAt((int)this.focusedItem.proposedLayoutRectangle.Location.X, (int)this.focusedItem.proposedLayoutRectangle.Location.Y);
@@ -818,7 +818,7 @@ namespace Janus.Windows.TimeLine
 						TimeLineItem itemTemp = item.Record;
 						if (dateVisibleLast <= itemTemp.StartTime)
 						{
-							// Same tie rule as FindPreviousItem, but with d() at or before
+							// Same tie rule as FindPreviousItem, but with Lane at or before
 							// lastIndex.
 							if (!(dateVisibleLast == itemTemp.StartTime && (itemTemp.ownerIndex == firstIndex || itemTemp.Lane <= lastIndex)))
 							{
@@ -984,7 +984,7 @@ namespace Janus.Windows.TimeLine
 			}
 			bool changeHandled = false;
 			RowNode currentUtilizingItem;
-			// Every collapsed ancestor is expanded. t(), H() and Invalidate run once, and only if
+			// Every collapsed ancestor is expanded. FormatGroupRowList(), LayoutItems() and Invalidate run once, and only if
 			// something was expanded.
 			for (currentUtilizingItem = itemUtilizer.ParentNode; currentUtilizingItem != null; currentUtilizingItem = currentUtilizingItem.ParentNode)
 			{
@@ -1330,8 +1330,8 @@ namespace Janus.Windows.TimeLine
 					this.IsThemed = false;
 				}
 
-				// Pending work runs in this order: layout b, then r, L, s and the item pass c, all
-				// before any drawing.
+				// Pending work runs in this order: CalculateChunks, then UpdateMinMaxDates, UpdateLayouts,
+				// InitializeValueLists and the item pass DrawTimeline, all before any drawing.
 				if (this.measuresPending)
 				{
 					if (!this.timescaleValidationOn)
@@ -1371,7 +1371,7 @@ namespace Janus.Windows.TimeLine
 				trimFormat.Trimming = StringTrimming.EllipsisCharacter;
 
 				Rectangle client = this.ClientRectangle;
-				// The header strip is base.h() + 1 pixels high, and the tier scales are clipped to
+				// The header strip is base.Margin + 1 pixels high, and the tier scales are clipped to
 				// it.
 				client.Height = base.Margin + 1;
 
@@ -1548,7 +1548,7 @@ namespace Janus.Windows.TimeLine
 					}
 					else
 					{
-						// For a non-group row, the walk goes up through a() until it finds a group
+						// For a non-group row, the walk goes up through Parent until it finds a group
 						// row. If none is found, or any exception occurs, the result is null.
 						areaResult = areaResult.Parent;
 						while (areaResult != null)
@@ -1601,7 +1601,7 @@ namespace Janus.Windows.TimeLine
 			{
 				foreach (RowInfo area in this.visibleRows)
 				{
-					// Returns the first area whose b() equals searchTag, or null when none does.
+					// Returns the first area whose NodeIndex equals searchTag, or null when none does.
 					if (area.NodeIndex == searchTag)
 					{
 						areaResult = area;

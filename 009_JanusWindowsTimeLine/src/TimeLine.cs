@@ -583,7 +583,7 @@ namespace Janus.Windows.TimeLine
                 pvItems.DeserializeObject(layoutItems);
             }
 
-            // K runs after both the full and the partial load.
+            // RebuildRows runs after both the full and the partial load.
             RebuildRows();
         }
 
@@ -1145,7 +1145,7 @@ namespace Janus.Windows.TimeLine
                     // key: Return
                     if (this.focusedRow.RowType == RowType.Group)
                     {
-                        // Each change to Expanded in this method is followed by t, H and
+                        // Each change to Expanded in this method is followed by FormatGroupRowList, LayoutItems and
                         // Invalidate in that order. Keep the three calls together.
                         this.focusedRow.Node.Expanded = !this.focusedRow.Node.Expanded;
 
@@ -1202,8 +1202,8 @@ namespace Janus.Windows.TimeLine
                             this.SelectGroupRow(trTarget);
                             this.focusedRow = trTarget;
                             this.focusedItem = null;
-                            // b() is used as the row's position in visibleRows. Scrolling happens
-                            // only when that position is below h(), and it sets the scroll value
+                            // NodeIndex is used as the row's position in visibleRows. Scrolling happens
+                            // only when that position is below base.VScroll.Value, and it sets the scroll value
                             // to exactly that position.
                             if (trTarget.NodeIndex < base.VScroll.Value)
                             {
@@ -1253,8 +1253,8 @@ namespace Janus.Windows.TimeLine
                             this.focusedRow = trTarget;
                             this.focusedItem = null;
 
-                            // Scrolls just enough to bring the target row into view. Example: h()
-                            // at 10, d() at 5 and a target at position 15 give 16 > 15, so e
+                            // Scrolls just enough to bring the target row into view. Example: VScroll.Value
+                            // at 10, LargeChange at 5 and a target at position 15 give 16 > 15, so VScroll.Value
                             // receives 11.
                             if (trTarget.NodeIndex + 1 > base.VScroll.Value + base.VScroll.LargeChange)
                             {
@@ -1574,7 +1574,7 @@ namespace Janus.Windows.TimeLine
 
                 this.selectedRange.Start = tStartTime;
                 this.selectedRange.End = tEndTime;
-                // Only the region returned by BottomTier.a() is repainted, unlike the bare-arrow
+                // Only the region returned by BottomTier.Bounds is repainted, unlike the bare-arrow
                 // path, which invalidates the whole control.
                 base.Invalidate(this.BottomTier.Bounds);
                 return true;

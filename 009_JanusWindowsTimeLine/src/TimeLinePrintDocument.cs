@@ -710,7 +710,7 @@ namespace Janus.Windows.TimeLine
                 int seconds = 0;
                 if (timeLine.Groups.Count > 0)
                 {
-                    // Converts the pixel width of the group indents into time. acl is used here as
+                    // Converts the pixel width of the group indents into time. secondsPerPixel is used here as
                     // seconds per interval, and 1 is added to round up. For example, 40 px at 84
                     // px per 3600 s gives 1714 + 1 s.
                     seconds = (int)(((float)(timeLine.GroupIndent * (timeLine.Groups.Count - 1)) / (float)intervalWidth) * timeLine.secondsPerPixel) + 1;
@@ -1238,7 +1238,7 @@ namespace Janus.Windows.TimeLine
             else
             {
                 long ticks = pageEndDate.Subtract(pageStartDate).Ticks;
-                // A tick is 100 ns, so 10,000,000 ticks make one second. acl is multiplied to
+                // A tick is 100 ns, so 10,000,000 ticks make one second. secondsPerPixel is multiplied to
                 // match the tick count.
                 float intervals = (float)ticks / (float)(timeLine.secondsPerPixel * 10000000L);
                 bounds.Width = (int)(intervals * intervalWidth);
