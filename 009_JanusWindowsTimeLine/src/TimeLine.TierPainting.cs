@@ -112,7 +112,7 @@ namespace Janus.Windows.TimeLine
 					graphics.FillRectangle(this.dragHelper.GetHeaderBackGroundBrush(fillBounds, visualStyle), indentBounds);
 				}
 				// Separators go between ancestor indent columns only: none at the left edge (i =
-				// 0), and the row's own left border is drawn at 133.
+				// 0), and the row's own left border is drawn below with the top and bottom borders.
 				for (int i = level - 1; i > 0; i--)
 				{
 					int lineX = rectangle.Left + i * this.groupIndent;

@@ -69,7 +69,7 @@ namespace Janus.Windows.TimeLine
 
 			// The value list is read only when HasValueList is true. The ValueList getter creates
 			// the collection on demand once serializeHasValueList is set, so this assignment must
-			// come before line 68.
+			// come before the ValueList is read below.
 			serializeHasValueList = (bool)Janus.Windows.Common.Layouts.JanusLayoutReader.GetPropertyValue(info, "HasValueList", typeof(bool), false);
 			if (serializeHasValueList)
 			{
