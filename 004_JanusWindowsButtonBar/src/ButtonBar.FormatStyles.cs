@@ -170,7 +170,7 @@ namespace Janus.Windows.ButtonBar
                 if (drawHot || drawSelected)
                 {
                     // The brush is built once, on first use, from the first four small images and
-                    // reused afterwards, so smallButtons must hold at least four images by then.
+                    // reused afterwards, so internalImageList must hold at least four images by then.
                     if (this.scrollHelper == null)
                     {
                         this.scrollHelper = new ThemePainter(this.internalImageList.Images[0],

@@ -31,7 +31,7 @@ namespace Janus.Windows.ButtonBar
 			int top = this.workArea.Top;
 			int height = this.workArea.Height;
 
-			// At the end, d() is called on style only when a returned an object other than
+			// At the end, DisposeResources() is called on style only when Merge returned an object other than
 			// formatStyle.
 			ButtonBarFormatStyle style = formatStyle.Merge(groupsFormatStyle);
 
@@ -669,7 +669,7 @@ namespace Janus.Windows.ButtonBar
 		// Return item at location or null.
 		private ButtonBarItem GetItemAt(int x, int y)
 		{
-			// Only activeGroup's items inside clientArea are tested. In LargeIcons view, the rectangle from b()
+			// Only activeGroup's items inside clientArea are tested. In LargeIcons view, the rectangle from TextBounds
 			// grown by 2 px above and below also counts as a hit.
 			if (activeGroup == null)
 			{
@@ -1016,7 +1016,7 @@ namespace Janus.Windows.ButtonBar
 		private int GetGroupImageIndex(ButtonBarGroup group)
 		{
 			// Lookup order: disabled index when the group or control is disabled, focus index when
-			// lr is Focus or SelectedFocus, then ImageIndex, then defaultGroupImageIndex. An index counts only if it
+			// group.state is Focus or SelectedFocus, then ImageIndex, then defaultGroupImageIndex. An index counts only if it
 			// is in 0..Count-1 of smallImageList. With 4 images, ImageIndex 7 and defaultGroupImageIndex 2, the result is 2. Any
 			// exception gives -1.
 			if (group.Image == null && group.Icon == null)

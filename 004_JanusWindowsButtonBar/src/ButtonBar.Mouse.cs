@@ -148,7 +148,7 @@ namespace Janus.Windows.ButtonBar
 				ButtonBarItem lastItem = GetLastVisibleItem(activeGroup);
 				if (orientation == ButtonBarOrientation.Horizontal && (activeGroup.View == ButtonBarView.LargeIcons || lastItem == null))
 				{
-					// The marker strip is 15 px wide and centred on gu (dropLinePosition-8 to dropLinePosition+6). dropLinePosition is
+					// The marker strip is 15 px wide and centred on dropLinePosition (dropLinePosition-8 to dropLinePosition+6). dropLinePosition is
 					// clamped so the strip never starts before clientArea, so dropLinePosition = clientArea.Left+3 becomes
 					// clientArea.Left+8.
 					if (dropLinePosition - 8 < clientArea.Left)
@@ -787,7 +787,7 @@ namespace Janus.Windows.ButtonBar
 
 		private ButtonBarFormatStyle GetGroupFormatStyle(ButtonBarGroup group)
 		{
-			// The call a() can hand back its receiver. An intermediate style is finished with d()
+			// The call Merge() can hand back its receiver. An intermediate style is finished with DisposeResources()
 			// only when it is not the style being returned.
 			ButtonBarFormatStyle defaultStyle = CreateDefaultFormatStyle();
 			ButtonBarFormatStyle controlStyle = defaultStyle.Merge(groupsFormatStyle);

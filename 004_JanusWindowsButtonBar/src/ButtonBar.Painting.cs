@@ -427,7 +427,7 @@ namespace Janus.Windows.ButtonBar
 				// I move the rectangle's Rect 1 pixel UP-LEFT...
 				rc.Offset(-1, -1);
 
-				// Draw the string again with the brDark
+				// Draw the string again with the tempBrushDark
 				g.DrawString(s, f, tempBrushDark, rc, alignStringFormat);	
 			}
 		}

@@ -262,7 +262,7 @@ namespace Janus.Windows.ButtonBar
 				if (!handled)
 					DrawGroup(grfx, group, group.Bounds, r8, true);
 
-				// A per-group style is passed to d() only when it differs from r4, so the shared
+				// A per-group style is passed to DisposeResources() only when it differs from r4, so the shared
 				// header style survives the loop. r4 is handled the same way after the loop.
 				if (r8 != r4)
 					r8.DisposeResources();
@@ -359,8 +359,8 @@ namespace Janus.Windows.ButtonBar
 			handled = false;
 
 			Rectangle rec2 = Rectangle.Intersect(clipRectangle, clientArea);
-			// In SmallIcons only the image rectangle c() is tested. Other views also test the text
-			// rectangle b(), so an item whose text alone lies in the invalidated area is still
+			// In SmallIcons only the image rectangle Boundaries is tested. Other views also test the text
+			// rectangle TextBounds, so an item whose text alone lies in the invalidated area is still
 			// repainted.
 			if (activeGroup.View == ButtonBarView.SmallIcons)
 			{
@@ -790,7 +790,7 @@ namespace Janus.Windows.ButtonBar
 				if (backgroundBrush != null)
 				{
 					grfx.FillRectangle(backgroundBrush, clipRectangle);
-					// In this branch the brush comes from s, so s.d() is called rather than
+					// In this branch the brush comes from s, so s.DisposeResources() is called rather than
 					// disposing the brush directly.
 					s.DisposeResources();
 				}
@@ -1073,13 +1073,13 @@ namespace Janus.Windows.ButtonBar
 		private void PaintItem(Graphics grfx, ButtonBarItem item, ButtonBarFormatStyle itemStyleToUse, bool drawItemName)
 		{
 			// In the SelectedFocus branch below, both variants are derived from itemStyleToUse.
-			// Only the hoverItemFormatStyle variant is kept. The selectedItemFormatStyle variant is passed to d() when it is a separate
+			// Only the hoverItemFormatStyle variant is kept. The selectedItemFormatStyle variant is passed to DisposeResources() when it is a separate
 			// object.
 			bool itemSelected = false;
 			bool itemFocused = false;
 			bool hasUser32 = false;
 
-			// Despite its name, this holds a(ThemedArea.Items). When true, the frame is painted
+			// Despite its name, this holds IsThemed(ThemedArea.Items). When true, the frame is painted
 			// through scrollHelper or TooltipThemePainter instead of through it.
 			bool onlyHandleOwnerDrawnArea = IsThemed(ThemedArea.Items);
 			// An item counts as enabled only if the item, the control and the selected group are
@@ -1203,7 +1203,7 @@ namespace Janus.Windows.ButtonBar
 			if (drawItemName)
 				PaintItemText(grfx, item, aux2, vs);
 
-			// d() is called only when aux2 was derived here, so the caller's itemStyleToUse is
+			// DisposeResources() is called only when aux2 was derived here, so the caller's itemStyleToUse is
 			// never passed to it.
 			if (aux2 != itemStyleToUse)
 				aux2.DisposeResources();
@@ -1315,7 +1315,7 @@ namespace Janus.Windows.ButtonBar
 		/// -----------------------------------------------------------------------------
 		protected override void OnSystemColorsChanged(EventArgs e)
 		{
-			// The hover and selected styles are reapplied from their lf values so they pick up the
+			// The hover and selected styles are reapplied from their buttonBarStyle values so they pick up the
 			// new system colours. Invalidate(true) repaints child controls too.
 			base.OnSystemColorsChanged(e);
 			HoverGroupFormatStyle.ApplyButtonBarStyle(hoverGroupFormatStyle.buttonBarStyle);

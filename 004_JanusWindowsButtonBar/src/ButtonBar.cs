@@ -645,7 +645,7 @@ namespace Janus.Windows.ButtonBar
             get { return this.currentLayout; }
             set
             {
-                // A layout whose rt() is not this control is rejected, as is one for which a() is
+                // A layout whose GetButtonBar() is not this control is rejected, as is one for which IsResolvable is
                 // false.
                 if ((value != null) && (value.GetButtonBar() != this))
                 {
@@ -697,7 +697,7 @@ namespace Janus.Windows.ButtonBar
             {
                 layout = this.currentLayout.GetResolvedLayout();
             }
-            // A null layout, or one whose string matches this value, goes through b with a fresh
+            // A null layout, or one whose string matches this value, goes through LoadLayout with a fresh
             // reader rather than the stored-key path. That branch calls neither Update nor
             // OnLayoutLoad.
             if ((layout == null) || (layout.LayoutString == global::b.a("")))
