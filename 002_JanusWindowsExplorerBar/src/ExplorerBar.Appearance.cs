@@ -290,7 +290,7 @@ namespace Janus.Windows.ExplorerBar
 			// visible.
 			this.scrollBar.Visible = false;
 			this.scrollBar.AddScrollHandler(new EventHandler(this.panel_Scroll));
-			this.scrollBar.VisibleChanged += this.scrollDownButtonV1_OnLocationChanged;
+			this.scrollBar.VisibleChanged += this.Scroller_OnVisibleChanged;
 			this.scrollBar.MouseDown += this.Scroller_OnMouseDown;
 			this.scrollBar.MouseMove += this.Scroller_OnMouseMove;
 			this.scrollBar.MouseUp += this.Scroller_OnMouseUp;

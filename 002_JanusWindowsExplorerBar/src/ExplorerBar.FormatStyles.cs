@@ -743,11 +743,11 @@ namespace Janus.Windows.ExplorerBar
             this.OnMouseMove(ev);
         }
         /// <summary>
-        /// Handles OnLocationChanged from the scrollController 
+        /// Handles VisibleChanged from the scroll bar 
         /// </summary>
         /// <param name="sender"></param>
         /// <param name="e"></param>
-        private void scrollDownButtonV1_OnLocationChanged(object sender, EventArgs e)
+        private void Scroller_OnVisibleChanged(object sender, EventArgs e)
         {
             // Groups are narrowed by the scroller width when the scroller is visible and widened
             // when it is hidden. Under right-to-left they are also moved right by that width,
