@@ -636,8 +636,8 @@ namespace Janus.Windows.ExplorerBar
 				rectText.Width -= exbi.Indent;
 			}
 
-			int iw=0;
-			int ih=0;
+			int imageHeight=0;
+			int imageWidth=0;
 			Size size = Size.Empty;
             
 
@@ -666,27 +666,26 @@ namespace Janus.Windows.ExplorerBar
 					size = GetItemIconSize(exbi);
 					
 					
-					// iw holds the image height and ih its width.
-					iw = size.Height;
-					ih = size.Width;
+					imageHeight = size.Height;
+					imageWidth = size.Width;
 					int actualIPos = 0;
 					// The image is centred vertically when the row is taller than it, otherwise
 					// bottom-aligned 2 px above the row bottom. Example: row top 100, height 24,
 					// image 16 gives y = 104.
-					if(rect.Height > iw)
+					if(rect.Height > imageHeight)
 					{
-						actualIPos = (rect.Height - iw) / 2 + rect.Top;
+						actualIPos = (rect.Height - imageHeight) / 2 + rect.Top;
 					}
 					else
 					{
-						actualIPos = rect.Bottom - 2 - iw;
+						actualIPos = rect.Bottom - 2 - imageHeight;
 					}
 
                     if (actualImageAlign == Alignment.Near)
                     {
                         // A near image sits 5 px in after the indent. Near text then starts 4 px
                         // right of it and gives up the image width plus 9 px.
-                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, ih, iw);
+                        rctImage = new Rectangle(rect.Left + 5 + exbi.Indent, actualIPos, imageWidth, imageHeight);
                         if (actualTextAlign == Alignment.Near)
 						{
 							rectText.X = rctImage.Right + 4;
@@ -699,7 +698,7 @@ namespace Janus.Windows.ExplorerBar
                     {
                         // A far image sits 5 px from the right edge. Only far-aligned text gives
                         // up room for it.
-                        rctImage = new Rectangle(rect.Right - ih - 5, actualIPos, ih, iw);
+                        rctImage = new Rectangle(rect.Right - imageWidth - 5, actualIPos, imageWidth, imageHeight);
                         if (actualTextAlign == Alignment.Far)
                         {
                             rectText.Width -= rctImage.Width + 9;
@@ -707,8 +706,8 @@ namespace Janus.Windows.ExplorerBar
                     }
                     else
                     {
-                        int xCent = rect.Left + exbi.Indent + (rect.Width - ih) / 2;
-                        rctImage = new Rectangle(xCent, actualIPos, ih, iw);
+                        int xCent = rect.Left + exbi.Indent + (rect.Width - imageWidth) / 2;
+                        rctImage = new Rectangle(xCent, actualIPos, imageWidth, imageHeight);
 
                     }
 					xImgPos = rctImage.Left;
