@@ -395,9 +395,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Other intervals are linear with secondsPerPixel seconds per unit of f. For example, secondsPerPixel 3600
+				// Other intervals are linear with secondsPerInterval seconds per unit of f. For example, secondsPerInterval 3600
 				// and f 2.25 add 8100 seconds.
-				result = result.AddSeconds( secondsPerPixel * f );
+				result = result.AddSeconds( secondsPerInterval * f );
 			}
 
 			return result;
@@ -425,7 +425,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				date = date.AddSeconds( secondsPerPixel * units );
+				date = date.AddSeconds( secondsPerInterval * units );
 			}
 
 			return date;
@@ -609,9 +609,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Intervals other than Year and Month return secondsPerPixel as is, whatever date and previous
+				// Intervals other than Year and Month return secondsPerInterval as is, whatever date and previous
 				// are.
-				return secondsPerPixel;
+				return secondsPerInterval;
 			}
 		}
 

@@ -58,11 +58,11 @@ namespace Janus.Windows.TimeLine
 
 			// added the offset for the first item
 			int x = startX + clipRectangle.Left;
-			int seconds = secondsPerPixel;
+			int seconds = secondsPerInterval;
 			while (x < clipRectangle.Right)
 			{
 				// Years and months vary in length, so they advance by calendar arithmetic; every
-				// other interval advances by the fixed number of seconds held in secondsPerPixel.
+				// other interval advances by the fixed number of seconds held in secondsPerInterval.
 				if (BottomTier.Interval == TimeLineInterval.Year)
 				{
 					columnEnd = columnStart.AddYears(BottomTier.Count);

@@ -874,15 +874,15 @@ namespace Janus.Windows.TimeLine
 				case TimeLineInterval.Week:
 					startDateTime = startDateTime.Date;
 					TimeSpan diffs = endDateTime.Date.Subtract(startDateTime.Date);
-					// secondsPerPixel is seconds per bottom interval times Count, so 86400/(secondsPerPixel/7) is 1/Count.
+					// secondsPerInterval is seconds per bottom interval times Count, so 86400/(secondsPerInterval/7) is 1/Count.
 					// 14 days with Count 1 gives 14/7 = 2 intervals.
-					leftCoordinate = diffs.TotalDays / 7 * (86400d / (secondsPerPixel / 7d));
-					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) / 7 * (86400d / (secondsPerPixel / 7d));
+					leftCoordinate = diffs.TotalDays / 7 * (86400d / (secondsPerInterval / 7d));
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) / 7 * (86400d / (secondsPerInterval / 7d));
 					break;
 				default:
 					TimeSpan days = endDateTime.Date.Subtract(startDateTime.Date);
-					leftCoordinate = days.TotalDays * (86400 / (double)secondsPerPixel);
-					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) * (86400 / (double)secondsPerPixel);
+					leftCoordinate = days.TotalDays * (86400 / (double)secondsPerInterval);
+					leftCoordinate += (endDateTime.TimeOfDay.TotalDays - startDateTime.TimeOfDay.TotalDays) * (86400 / (double)secondsPerInterval);
 					break;
 			}
 			return leftCoordinate;
@@ -943,30 +943,30 @@ namespace Janus.Windows.TimeLine
 				switch (BottomTier.Interval)
 				{
 					case TimeLineInterval.Hour:
-						secondsPerPixel = 3600;
+						secondsPerInterval = 3600;
 						break;
 					case TimeLineInterval.Day:
-						secondsPerPixel = 86400;
+						secondsPerInterval = 86400;
 						break;
 					case TimeLineInterval.Week:
-						secondsPerPixel = 604800;
+						secondsPerInterval = 604800;
 						break;
 					case TimeLineInterval.Second:
-						secondsPerPixel = 1;
+						secondsPerInterval = 1;
 						break;
 					case TimeLineInterval.Minute:
-						secondsPerPixel = 60;
+						secondsPerInterval = 60;
 						break;
 					case TimeLineInterval.Year:
 					case TimeLineInterval.Month:
 						FirstDate = firstDate.Date;
-						secondsPerPixel = 86400;
+						secondsPerInterval = 86400;
 						break;
 				}
 
 				// Multiplied after the switch, so every interval's unit, including the 86400 for
 				// Year and Month, is scaled by Count.
-				secondsPerPixel = secondsPerPixel * BottomTier.Count;
+				secondsPerInterval = secondsPerInterval * BottomTier.Count;
 				rangeAnchor = selectedRange.End;
 
 				ProcessFilter();
@@ -1069,7 +1069,7 @@ namespace Janus.Windows.TimeLine
 					{
 						// Moves the first interval left by the part of it that firstDate lies past its
 						// start. With Day, intervalWidth 100 and firstDate at 06:00, columnWidth drops by 25.
-						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerInterval * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Minute:
@@ -1082,11 +1082,11 @@ namespace Janus.Windows.TimeLine
 					base.SetHorizontalBar(0, 180 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
-						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerInterval * intervalWidth;
 					}
 					else
 					{
-						columnWidth -= (float)firstDate.TimeOfDay.Seconds / (float)secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.TimeOfDay.Seconds / (float)secondsPerInterval * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Hour:
@@ -1099,11 +1099,11 @@ namespace Janus.Windows.TimeLine
 					base.SetHorizontalBar(0, 154 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
-						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerInterval * intervalWidth;
 					}
 					else
 					{
-						columnWidth -= (float)(firstDate.TimeOfDay.Minutes * 60 + firstDate.TimeOfDay.Seconds) / (float)secondsPerPixel * intervalWidth;
+						columnWidth -= (float)(firstDate.TimeOfDay.Minutes * 60 + firstDate.TimeOfDay.Seconds) / (float)secondsPerInterval * intervalWidth;
 					}
 					break;
 				case TimeLineInterval.Month:
@@ -1131,7 +1131,7 @@ namespace Janus.Windows.TimeLine
 						base.HScroll.LargeChange = 11;
 					}
 					base.SetHorizontalBar(0, 46 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
-					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
+					columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerInterval * intervalWidth;
 					break;
 				case TimeLineInterval.Year:
 
@@ -1167,11 +1167,11 @@ namespace Janus.Windows.TimeLine
 					base.SetHorizontalBar(0, 82 + numOfIntervals, ClientRectangle.Width / intervalWidth, horizontalScrollValue);
 					if (upperDateMiddle != firstDate)
 					{
-						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.Subtract(upperDateMiddle).TotalSeconds / secondsPerInterval * intervalWidth;
 					}
 					else
 					{
-						columnWidth -= (float)firstDate.TimeOfDay.TotalSeconds / secondsPerPixel * intervalWidth;
+						columnWidth -= (float)firstDate.TimeOfDay.TotalSeconds / secondsPerInterval * intervalWidth;
 					}
 					break;
 			}
@@ -1187,9 +1187,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Ends one interval past the right edge: width 800, intervalWidth 100 and secondsPerPixel 3600 give
+				// Ends one interval past the right edge: width 800, intervalWidth 100 and secondsPerInterval 3600 give
 				// 8*3600 + 3600 = 32400 s, nine hours past firstDate.
-				OnLastDateChanged(firstDate.AddSeconds((float)((float)ClientRectangle.Width / (float)intervalWidth) * secondsPerPixel + secondsPerPixel));
+				OnLastDateChanged(firstDate.AddSeconds((float)((float)ClientRectangle.Width / (float)intervalWidth) * secondsPerInterval + secondsPerInterval));
 			}
 
 
@@ -1436,7 +1436,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		private DateTime AddIntervals(DateTime date, float intervals)
 		{
-			return date.AddSeconds(intervals * secondsPerPixel);
+			return date.AddSeconds(intervals * secondsPerInterval);
 		}
 
 		/// <summary>
@@ -1463,7 +1463,7 @@ namespace Janus.Windows.TimeLine
 			{
 				return (firstDate - AddIntervals(firstDate, -1)).TotalSeconds;
 			}
-			return secondsPerPixel;
+			return secondsPerInterval;
 		}
 
 		/// <summary>

@@ -306,9 +306,9 @@ namespace Janus.Windows.TimeLine
                     }
                     else
                     {
-                        // Other intervals step by secondsPerPixel seconds; for example, secondsPerPixel 3600 moves one
+                        // Other intervals step by secondsPerInterval seconds; for example, secondsPerInterval 3600 moves one
                         // hour.
-                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.intervalWidth * this.secondsPerPixel);
+                        float scrollPositionScalingExposed = direction * ((float)h / (float)this.intervalWidth * this.secondsPerInterval);
                         this.FirstDate = this.firstDate.AddSeconds(scrollPositionScalingExposed);
                     }
 
@@ -951,12 +951,12 @@ namespace Janus.Windows.TimeLine
 			if (this.groups.Count > 0)
 			{
 				// The leading group columns, groupIndent pixels each, are converted to seconds through intervalWidth
-				// and secondsPerPixel, plus one second. Example: 3 groups, groupIndent 20, intervalWidth 40 and secondsPerPixel 3600 give 40
+				// and secondsPerInterval, plus one second. Example: 3 groups, groupIndent 20, intervalWidth 40 and secondsPerInterval 3600 give 40
 				// / 40 × 3600 + 1 = 3601 seconds.
-				secondsForRowSwitch = (int)((float)(this.groupIndent * (this.groups.Count - 1)) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				secondsForRowSwitch = (int)((float)(this.groupIndent * (this.groups.Count - 1)) / (float)this.intervalWidth * this.secondsPerInterval) + 1;
 				if (this.showLastGroupAsRowHeader)
 				{
-					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerInterval) + 1;
 				}
 			}
 
@@ -1018,15 +1018,15 @@ namespace Janus.Windows.TimeLine
 			// rowHeaderWidth counts, and only when ShowLastGroupAsRowHeader is on.
 			if (itemUtilizer.Record.GroupIndex > 0)
 			{
-				secondsForRowSwitch = (int)((float)(this.groupIndent * itemUtilizer.Record.GroupIndex) / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				secondsForRowSwitch = (int)((float)(this.groupIndent * itemUtilizer.Record.GroupIndex) / (float)this.intervalWidth * this.secondsPerInterval) + 1;
 				if (this.showLastGroupAsRowHeader)
 				{
-					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+					secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerInterval) + 1;
 				}
 			}
 			else if (this.groups.Count > 0 && this.ShowLastGroupAsRowHeader)
 			{
-				secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerPixel) + 1;
+				secondsForRowSwitch += (int)((float)this.rowHeaderWidth / (float)this.intervalWidth * this.secondsPerInterval) + 1;
 			}
 			System.DateTime dateUtilizerStart = itemUtilizer.Record.StartTime;
 			if (dateUtilizerStart > DateTime.MinValue)
@@ -1204,9 +1204,9 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				// Example: factor 3, pscap 8, intervalWidth 40 and secondsPerPixel 3600 give 2160 seconds. Ceiling rounds
+				// Example: factor 3, pscap 8, intervalWidth 40 and secondsPerInterval 3600 give 2160 seconds. Ceiling rounds
 				// partial seconds toward the later date.
-				float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth * this.secondsPerPixel);
+				float resultingFactor = factor * ((float)pscap / (float)this.intervalWidth * this.secondsPerInterval);
 				dateScrolled = this.firstDate.AddSeconds((int)Math.Ceiling(resultingFactor));
 				// horizontalScrollValue is resynced only when the date actually moved, so tiny drags add up until
 				// they amount to a second.

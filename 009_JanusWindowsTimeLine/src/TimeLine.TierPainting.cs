@@ -671,7 +671,7 @@ namespace Janus.Windows.TimeLine
 			}
 			else
 			{
-				width = this.GetSelectedRangeSeconds() / this.secondsPerPixel * this.intervalWidth;
+				width = this.GetSelectedRangeSeconds() / this.secondsPerInterval * this.intervalWidth;
 			}
 			return new RectangleF((float) x, (float) r.Y, (float) width, (float) r.Height);
 		}
@@ -1084,7 +1084,7 @@ namespace Janus.Windows.TimeLine
                 }
                 else
                 {
-                    time = time.AddSeconds(this.secondsPerPixel);
+                    time = time.AddSeconds(this.secondsPerInterval);
                 }
 				// intervalWidth is added to the x position, so it is the pixel step between
 				// ticks, as colWidth is the first x.

@@ -148,7 +148,7 @@ namespace Janus.Windows.TimeLine
         private int updateCount;
         private bool needsLayout;
         private int visibleColumns;
-        internal int secondsPerPixel;
+        internal int secondsPerInterval;
         private double pixelsPerSecond;
         private DateTime lastDate;
         private bool showTopTier;

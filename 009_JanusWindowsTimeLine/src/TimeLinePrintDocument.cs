@@ -210,7 +210,7 @@ namespace Janus.Windows.TimeLine
             // An empty range is widened to one interval so there is something to print.
             if (StartDate == EndDate)
             {
-                EndDate = StartDate.AddSeconds(timeLine.secondsPerPixel);
+                EndDate = StartDate.AddSeconds(timeLine.secondsPerInterval);
             }
             // Resetting the page counter makes the first OnPrintPage paginate again.
             currentPage = 0;
@@ -607,7 +607,7 @@ namespace Janus.Windows.TimeLine
             }
             else
             {
-                pageEndDate = from.AddSeconds(timeLine.secondsPerPixel * intervals);
+                pageEndDate = from.AddSeconds(timeLine.secondsPerInterval * intervals);
             }
         }
 
@@ -669,8 +669,8 @@ namespace Janus.Windows.TimeLine
             {
                 // Rounds up to whole intervals. An empty or partial range still counts as one
                 // interval, which keeps the width division below away from zero.
-                intervals = (int)(totalTicks / (timeLine.secondsPerPixel * 10000000L));
-                if (intervals == 0 || totalTicks % (timeLine.secondsPerPixel * 10000000L) != 0)
+                intervals = (int)(totalTicks / (timeLine.secondsPerInterval * 10000000L));
+                if (intervals == 0 || totalTicks % (timeLine.secondsPerInterval * 10000000L) != 0)
                 {
                     intervals++;
                 }
@@ -710,13 +710,13 @@ namespace Janus.Windows.TimeLine
                 int seconds = 0;
                 if (timeLine.Groups.Count > 0)
                 {
-                    // Converts the pixel width of the group indents into time. secondsPerPixel is used here as
+                    // Converts the pixel width of the group indents into time. secondsPerInterval is used here as
                     // seconds per interval, and 1 is added to round up. For example, 40 px at 84
                     // px per 3600 s gives 1714 + 1 s.
-                    seconds = (int)(((float)(timeLine.GroupIndent * (timeLine.Groups.Count - 1)) / (float)intervalWidth) * timeLine.secondsPerPixel) + 1;
+                    seconds = (int)(((float)(timeLine.GroupIndent * (timeLine.Groups.Count - 1)) / (float)intervalWidth) * timeLine.secondsPerInterval) + 1;
                     if (timeLine.ShowLastGroupAsRowHeader)
                     {
-                        seconds += (int)(((float)timeLine.RowHeaderWidth / (float)intervalWidth) * timeLine.secondsPerPixel) + 1;
+                        seconds += (int)(((float)timeLine.RowHeaderWidth / (float)intervalWidth) * timeLine.secondsPerInterval) + 1;
                     }
                 }
                 // Moving the start earlier keeps the items at StartDate to the right of the indent
@@ -905,7 +905,7 @@ namespace Janus.Windows.TimeLine
             // intervalStart is the tier boundary at or before pageStartDate. The gap between the
             // two shifts the scale left.
             intervalStart = timeLine.Floor(pageStartDate, TimeLine.BottomTier.Interval, TimeLine.BottomTier.Count);
-            int seconds = timeLine.secondsPerPixel;
+            int seconds = timeLine.secondsPerInterval;
             switch (TimeLine.BottomTier.Interval)
             {
                 case TimeLineInterval.Second:
@@ -1238,9 +1238,9 @@ namespace Janus.Windows.TimeLine
             else
             {
                 long ticks = pageEndDate.Subtract(pageStartDate).Ticks;
-                // A tick is 100 ns, so 10,000,000 ticks make one second. secondsPerPixel is multiplied to
+                // A tick is 100 ns, so 10,000,000 ticks make one second. secondsPerInterval is multiplied to
                 // match the tick count.
-                float intervals = (float)ticks / (float)(timeLine.secondsPerPixel * 10000000L);
+                float intervals = (float)ticks / (float)(timeLine.secondsPerInterval * 10000000L);
                 bounds.Width = (int)(intervals * intervalWidth);
             }
             int rowCount = rowsPerPage;
