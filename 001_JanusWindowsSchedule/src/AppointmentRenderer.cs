@@ -1431,8 +1431,8 @@ namespace Janus.Windows.Schedule
 			Color color2 = Color.FromArgb(0, 0, 0, 0);
 			Color color3 = Color.Black;
 			color = Color.FromArgb(60, color3);
-			Utilities.a(graph, new Point(rectangle.Right - 1, rectangle.Bottom), 40, -8, Color.Black, 80);
-			Utilities.a(graph, new Point(rectangle.Right - 1, rectangle.Top), 20, 8, Color.Black, 80);
+			Utilities.DrawShadowCorner(graph, new Point(rectangle.Right - 1, rectangle.Bottom), 40, -8, Color.Black, 80);
+			Utilities.DrawShadowCorner(graph, new Point(rectangle.Right - 1, rectangle.Top), 20, 8, Color.Black, 80);
 			Rectangle rect = new Rectangle(rectangle.X + 1, rectangle.Bottom - 1, rectangle.Width - 2, 6);
 			Rectangle rectangle3 = new Rectangle(rectangle.Right - 1, rectangle.Y + 5, 6, rectangle.Height - 5);
 			if ((rect.Width > 0) && (rect.Height > 0))

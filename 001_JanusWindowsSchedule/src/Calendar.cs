@@ -484,7 +484,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (this.headerFont == null)
 				{
-					Control c = Utilities.azd(this);
+					Control c = Utilities.GetParent(this);
 					if (c == null)
 						return Control.DefaultFont;
 					else	
@@ -800,7 +800,7 @@ namespace Janus.Windows.Schedule
 
 					#region Dibujo del rectángulo
 					Pen penDraw = new Pen(SystemColors.Highlight);
-					Utilities.a(g, penDraw, dayMouse.Bounds);
+					Utilities.DrawBorder(g, penDraw, dayMouse.Bounds);
 					penDraw.Dispose();
 					penDraw = null;
 					#endregion
@@ -985,7 +985,7 @@ namespace Janus.Windows.Schedule
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
                     penBackQuilt = new Pen(this.office2003.n);
-                    rc = Utilities.a(graphics,penBackQuilt,rc);
+                    rc = Utilities.DrawBorder(graphics,penBackQuilt,rc);
                     penBackQuilt.Dispose();
                     penBackQuilt = null;
                     return;
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.Schedule
             Pen penBasicQuilt = null;
 
             if(this.BorderStyleFinal == Janus.Windows.Schedule.BorderStyle.Flat)
-                Utilities.a(graphics, penBackQuilt, rc);
+                Utilities.DrawBorder(graphics, penBackQuilt, rc);
             else if (this.BorderStyleFinal != Janus.Windows.Schedule.BorderStyle.None)
             {
                 switch (this.BorderStyleFinal)
@@ -1209,15 +1209,15 @@ namespace Janus.Windows.Schedule
 				{
 					if (backgroundImageDrawMode == ImageDrawMode.Centered)
 					{
-						Utilities.b(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.DrawImageCentered(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Stretched)
 					{
-						Utilities.c(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.DrawImageStretched(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 					else if (backgroundImageDrawMode == ImageDrawMode.Tiled)
 					{
-						Utilities.a(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
+						Utilities.DrawImageTiled(graphics, this.BackgroundImage, this.controlRec, e.ClipRectangle);
 					}
 				}
 				

@@ -175,32 +175,32 @@ namespace Janus.Windows.Schedule
             {
                 // Items are compared through Utilities.Compare against the stored none/all values of
                 // the enum being edited.
-                if (Utilities.a(_allValue, colItem,null) == 0)
+                if (Utilities.Compare(_allValue, colItem,null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (Utilities.a(cbl.Items[i],_noneValue,null)==0)
+                            if (Utilities.Compare(cbl.Items[i],_noneValue,null)==0)
                             {
                                 // SetItemChecked inside ItemCheck raises this handler again for
                                 // each item; those nested calls land in the branches below.
                                 cbl.SetItemChecked(i, false);
                             }
-                            else if (Utilities.a(cbl.Items[i], _allValue, null) != 0)
+                            else if (Utilities.Compare(cbl.Items[i], _allValue, null) != 0)
                             {
                                 cbl.SetItemChecked(i, true);
                             }
                         }
                     }
                 }
-                else if (Utilities.a(colItem, _noneValue, null) == 0)
+                else if (Utilities.Compare(colItem, _noneValue, null) == 0)
                 {
                     if (e.NewValue == CheckState.Checked)
                     {
                         for (int i = 0; i < cbl.Items.Count; i++)
                         {
-                            if (Utilities.a(cbl.Items[i],_noneValue,null) != 0)
+                            if (Utilities.Compare(cbl.Items[i],_noneValue,null) != 0)
                             {
                                 cbl.SetItemChecked(i, false);
                             }

@@ -186,7 +186,7 @@ namespace Janus.Windows.Schedule
 			if (_dispose) { return ; }
 					
 			_timer.Enabled = false ;
-			Utilities.b(this, false) ;
+			Utilities.SetCapture(this, false) ;
 			_CloseDropDown(cancel);
 			_isDropped=false;
 			// The calendar receives the final selection, which is DateTime.MinValue when the mouse
@@ -252,7 +252,7 @@ namespace Janus.Windows.Schedule
 		
 			// Captures the mouse so moves and the release outside the window still reach this
 			// control.
-			Utilities.b(this, true);
+			Utilities.SetCapture(this, true);
 		}
 	  	
 		/// <summary>
@@ -306,7 +306,7 @@ namespace Janus.Windows.Schedule
 			b=null;
 			using (Pen penLine = new Pen(_lineColor)) 
 			{
-				Utilities.a(g, penLine , base.ClientRectangle);
+				Utilities.DrawBorder(g, penLine , base.ClientRectangle);
 			}
 			// Releases the fonts the style created while this paint was drawing.
 			_windowStyle.DisposeResources();

@@ -42,7 +42,7 @@ namespace Janus.Windows.Schedule
 			// HWND_TOPMOST with no move, no size and show window.
 			NativeMethods.SetWindowPos(Handle, new IntPtr(-1), 0, 0, 0, 0, 0x43);
 			base.Location		= pt;		
-			Utilities.b(this, true);
+			Utilities.SetCapture(this, true);
 		}
 
 		internal override void UnDrop(bool cancel)
@@ -51,7 +51,7 @@ namespace Janus.Windows.Schedule
 			// The saved handle is restored, undoing what was set at drop time.
 			NativeMethods.SetParent(Handle, lp_hWndOld);
 			_timer.Enabled			= false;
-			Utilities.b(this, false);
+			Utilities.SetCapture(this, false);
 			_isDropped					= false;
 			if (_selectionCallback != null)
 				_selectionCallback(_SelectedValue);

@@ -203,7 +203,7 @@ namespace Janus.Windows.Schedule
             Brush brush;
             if (bounds.Width > 0 && bounds.Height > 0)
             {
-                brush = new LinearGradientBrush(bounds, Utilities.a(this.att, this.atw, 0.5f), this.atw, 90f);
+                brush = new LinearGradientBrush(bounds, Utilities.BlendColors(this.att, this.atw, 0.5f), this.atw, 90f);
             }
             else
             {
@@ -229,7 +229,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.shadowPen == null)
             {
-                this.shadowPen = new Pen(Utilities.a(this.att, this.atu, 0.75f));
+                this.shadowPen = new Pen(Utilities.BlendColors(this.att, this.atu, 0.75f));
             }
             return this.shadowPen;
         }
@@ -247,7 +247,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.innerShadowPen == null)
             {
-                this.innerShadowPen = new Pen(Utilities.a(this.atw, this.att, 0.35f));
+                this.innerShadowPen = new Pen(Utilities.BlendColors(this.atw, this.att, 0.35f));
             }
             return this.innerShadowPen;
         }
@@ -256,7 +256,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.innerDarkPen == null)
             {
-                this.innerDarkPen = new Pen(Utilities.a(this.atw, this.att, 0.1f));
+                this.innerDarkPen = new Pen(Utilities.BlendColors(this.atw, this.att, 0.1f));
             }
             return this.innerDarkPen;
         }
@@ -350,7 +350,7 @@ namespace Janus.Windows.Schedule
                 {
                     // The hot frame gradient starts one pixel above the cell so the top line
                     // already shows the blended colour.
-                    brush = new LinearGradientBrush(new Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1), Utilities.a(this.atv, this.g, 0.5f), Utilities.a(Color.Red, this.g, 0.35f), 90f);
+                    brush = new LinearGradientBrush(new Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1), Utilities.BlendColors(this.atv, this.g, 0.5f), Utilities.BlendColors(Color.Red, this.g, 0.35f), 90f);
                     Pen pen2 = new Pen(brush);
                     graphics.DrawLine(pen2, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
                     graphics.DrawLine(pen2, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);

@@ -180,7 +180,7 @@ namespace Janus.Windows.Schedule
         }
         else
         {
-          Utilities.b((Control) this, false);
+          Utilities.SetCapture((Control) this, false);
           this.UnDrop(true);
         }
       }
@@ -190,7 +190,7 @@ namespace Janus.Windows.Schedule
     {
       if (!this.isDropped)
         return;
-      Utilities.b((Control) this, true);
+      Utilities.SetCapture((Control) this, true);
     }
 
     [EditorBrowsable(EditorBrowsableState.Never)]
@@ -233,7 +233,7 @@ namespace Janus.Windows.Schedule
       this.dropForm.TopMost = true;
       this.Visible = true;
       this.isDropped = true;
-      Utilities.a((Control) this);
+      Utilities.SetFocus((Control) this);
     }
 
     /// <summary>
@@ -322,7 +322,7 @@ namespace Janus.Windows.Schedule
       // again through its callback, and that second call returns at once.
       if (this.hiding || !this.isDropped)
         return;
-      Utilities.b((Control) this, false);
+      Utilities.SetCapture((Control) this, false);
       this.HideDropDown(cancel);
       this.isDropped = false;
       // The owner is told once, with whether the choice was cancelled, and then released.
@@ -538,7 +538,7 @@ namespace Janus.Windows.Schedule
     {
       this.components = new Container();
       this.verticalScroll.MouseUp += new MouseEventHandler(this._scrollBar_MouseUp);
-      Utilities.a((Control) this, true);
+      Utilities.SetAllowDrop((Control) this, true);
     }
   }
 }

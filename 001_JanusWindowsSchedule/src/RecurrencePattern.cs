@@ -655,9 +655,9 @@ namespace Janus.Windows.Schedule
 		{
 			// Calc default values for monthly patterns
 			dayOfMonth = date.Day;
-			dayOfWeek = Utilities.a(date.DayOfWeek);
+			dayOfWeek = Utilities.ToScheduleDayOfWeek(date.DayOfWeek);
 			monthOfYear = date.Month;
-			occurrenceInMonth = Utilities.aze(date, dayOfWeek);
+			occurrenceInMonth = Utilities.CountOccurrenceInMonth(date, dayOfWeek);
 		}
 		
 		internal string RecurrencePatternSerialized()

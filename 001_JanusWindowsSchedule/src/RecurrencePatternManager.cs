@@ -105,7 +105,7 @@ namespace Janus.Windows.Schedule
                         if (tempDate.Day == 1) isFound = true;
                         if (isFound)
                         {
-                            mnDay = Utilities.a(tempDate, pattern.DayOfWeek,
+                            mnDay = Utilities.GetOccurrenceInMonth(tempDate, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                             isFound = false;
                         }
@@ -135,7 +135,7 @@ namespace Janus.Windows.Schedule
                             {
                                 if (isFound && tempDate.Month == pattern.MonthOfYear)
                                 {
-                                    mnDay = Utilities.a(tempDate, pattern.DayOfWeek,
+                                    mnDay = Utilities.GetOccurrenceInMonth(tempDate, pattern.DayOfWeek,
                                         pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                                     isFound = false;
                                 }
@@ -160,7 +160,7 @@ namespace Janus.Windows.Schedule
             // Both weekday numbers are made 1-based, from 1 to 7, so they compare on the same
             // scale.
             int dateVal = ((int)date.DayOfWeek) + 1;
-            int firstDay = (int)Utilities.a(firstDayOfWeek) + 1;
+            int firstDay = (int)Utilities.ToDayOfWeek(firstDayOfWeek) + 1;
             int addDays = 0;
             if (dateVal > firstDay)
                 addDays =7- (dateVal - firstDay);
@@ -225,7 +225,7 @@ namespace Janus.Windows.Schedule
                                 {
                                     tDate = result.AddDays(c);
                                     c++;
-                                    ScheduleDayOfWeek weekDay= (ScheduleDayOfWeek) (Utilities.a(tDate.DayOfWeek));
+                                    ScheduleDayOfWeek weekDay= (ScheduleDayOfWeek) (Utilities.ToScheduleDayOfWeek(tDate.DayOfWeek));
                                     bool isWorkDay = (workWeek & weekDay)==ScheduleDayOfWeek.None ? false: true;
                                     if (isWorkDays)
                                     {
@@ -245,7 +245,7 @@ namespace Janus.Windows.Schedule
                             // If this month's Nth weekday is still on or after the start day, this
                             // month counts as the first occurrence; otherwise counting starts one
                             // interval later.
-                            if (Utilities.a(result, pattern.DayOfWeek,
+                            if (Utilities.GetOccurrenceInMonth(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day >= result.Day)
                             {
                                 result = new DateTime(result.Year, result.Month, 1).
@@ -256,7 +256,7 @@ namespace Janus.Windows.Schedule
                                 result = new DateTime(result.Year, result.Month, 1).
                                 AddMonths(pattern.Occurrences * pattern.Interval);
                             }
-                            return Utilities.a(result, pattern.DayOfWeek,
+                            return Utilities.GetOccurrenceInMonth(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
 
                         case RecurrenceType.Monthly:
@@ -277,12 +277,12 @@ namespace Janus.Windows.Schedule
                             // As in the MontNth branch above, counting starts one interval later
                             // when that year's occurrence falls before the start.
                             result = new DateTime(result.Year, pattern.MonthOfYear, 1);
-                            if (Utilities.a(result, pattern.DayOfWeek,
+                            if (Utilities.GetOccurrenceInMonth(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek) >= pattern.PatternStartDate)
                                 result = result.AddYears((pattern.Occurrences - 1) * pattern.Interval);
                             else
                                 result = result.AddYears(pattern.Occurrences * pattern.Interval);
-                            return Utilities.a(result, pattern.DayOfWeek,
+                            return Utilities.GetOccurrenceInMonth(result, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek);
                         case RecurrenceType.Yearly:
                             if (result.Month > pattern.MonthOfYear ||
@@ -302,7 +302,7 @@ namespace Janus.Windows.Schedule
                         case RecurrenceType.Weekly:
                             int countD = 0;
                             int dp = (int)result.DayOfWeek;
-                            int fd = (int)Utilities.a(firstDayOfWeek);
+                            int fd = (int)Utilities.ToDayOfWeek(firstDayOfWeek);
                             // Number of days left in the start's week after the start day, which
                             // is 6 when the start falls on the first day of the week.
                             int addVal=6;
@@ -317,7 +317,7 @@ namespace Janus.Windows.Schedule
                             // to Sunday after Saturday.
                             for (int i = 0; i <= addVal; i++)
                             {
-                                if ((pattern.DayOfWeek & Utilities.a((DayOfWeek)val)) != 0)
+                                if ((pattern.DayOfWeek & Utilities.ToScheduleDayOfWeek((DayOfWeek)val)) != 0)
                                 {
                                     countD++;
                                     if (countD == pattern.Occurrences)
@@ -335,7 +335,7 @@ namespace Janus.Windows.Schedule
                                 for (int d = 0; d < 7; d++)
                                 {
                                     DateTime wDate = tempDate.AddDays(d);
-                                    if ((pattern.DayOfWeek & Utilities.a(wDate.DayOfWeek)) != 0)
+                                    if ((pattern.DayOfWeek & Utilities.ToScheduleDayOfWeek(wDate.DayOfWeek)) != 0)
                                     {
                                         result = wDate;
                                         countD++;
@@ -599,7 +599,7 @@ namespace Janus.Windows.Schedule
                     {
                         if (isFound)
                         {
-                            mnDay = Utilities.a(tempDate, pattern.DayOfWeek,
+                            mnDay = Utilities.GetOccurrenceInMonth(tempDate, pattern.DayOfWeek,
                                 pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                             isFound = false;
                         }
@@ -702,7 +702,7 @@ namespace Janus.Windows.Schedule
                         {
                             if (isFound && tempDate.Month==pattern.MonthOfYear)
                             {
-                                mnDay = Utilities.a(tempDate, pattern.DayOfWeek,
+                                mnDay = Utilities.GetOccurrenceInMonth(tempDate, pattern.DayOfWeek,
                                     pattern.OccurrenceInMonth, firstDayOfWeek).Day;
                                 isFound = false;
                             }
@@ -745,7 +745,7 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    ScheduleDayOfWeek tWeekDay = (ScheduleDayOfWeek) (Utilities.a(tempDate.DayOfWeek));
+                    ScheduleDayOfWeek tWeekDay = (ScheduleDayOfWeek) (Utilities.ToScheduleDayOfWeek(tempDate.DayOfWeek));
                     bool isWorkDay =  (workWeek & tWeekDay)==ScheduleDayOfWeek.None?false:true;
                     if(pattern.DailyRecurrenceMode==DailyRecurrenceMode.WeekDays)
                         return isWorkDay;
@@ -757,13 +757,13 @@ namespace Janus.Windows.Schedule
         internal bool InWeeklyRecurrenceRange(DateTime tempDate, DateTime patternEndDate)
         {
             if (tempDate >= pattern.PatternStartDate && tempDate <= patternEndDate
-                && (Utilities.a(tempDate.DayOfWeek) & pattern.DayOfWeek) != 0)
+                && (Utilities.ToScheduleDayOfWeek(tempDate.DayOfWeek) & pattern.DayOfWeek) != 0)
             {
                 // With Interval 1 every matching weekday in the span counts, so no week stepping
                 // is needed.
                 if (pattern.Interval == 1) return true;
                 int T= 0;
-                DateTime weekStart = Utilities.a(pattern.PatternStartDate,pattern.DayOfWeek, tempDate);
+                DateTime weekStart = Utilities.NextAllowedDay(pattern.PatternStartDate,pattern.DayOfWeek, tempDate);
                 DateTime tempEndDate;
                 do
                 {

@@ -233,17 +233,17 @@ namespace Janus.Windows.Schedule
                 {
                     case ImageDrawMode.Tiled:
                         {
-                            Utilities.a(g, image, rect1, clipRectangle);
+                            Utilities.DrawImageTiled(g, image, rect1, clipRectangle);
                             break;
                         }
                     case ImageDrawMode.Stretched:
                         {
-                            Utilities.c(g, image, rect1, clipRectangle);
+                            Utilities.DrawImageStretched(g, image, rect1, clipRectangle);
                             break;
                         }
                     case ImageDrawMode.Centered:
                         {
-                            Utilities.b(g, image, rect1, clipRectangle);
+                            Utilities.DrawImageCentered(g, image, rect1, clipRectangle);
                             break;
                         }
                 }
@@ -446,7 +446,7 @@ namespace Janus.Windows.Schedule
                 // when there is none. Reset sets it back to null.
                 if (this.monthFont == null)
                 {
-                    Control control = Utilities.azd(this);
+                    Control control = Utilities.GetParent(this);
                     if (control == null)
                     {
                         return DefaultFont;
@@ -566,7 +566,7 @@ namespace Janus.Windows.Schedule
             {
                 if (this.weekFont == null)
                 {
-                    Control control = Utilities.azd(this);
+                    Control control = Utilities.GetParent(this);
                     if (control == null)
                     {
                         return DefaultFont;
@@ -658,7 +658,7 @@ namespace Janus.Windows.Schedule
             {
                 if (this.dayFont == null)
                 {
-                    Control control = Utilities.azd(this);
+                    Control control = Utilities.GetParent(this);
                     if (control == null)
                     {
                         return DefaultFont;

@@ -1178,7 +1178,7 @@ namespace Janus.Windows.Schedule
 			{
 				foreach (ScheduleHourRange sbr in difcol.GetHourRanges())
 				{
-					if (Utilities.a(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
+					if (Utilities.IsWithinWorkHours(dr, sbr.DayOfWeek, sbr.StartTime, sbr.EndTime))
 						return sbr.Enabled;
 				}
 			}

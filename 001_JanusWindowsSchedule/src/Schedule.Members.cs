@@ -288,13 +288,13 @@ namespace Janus.Windows.Schedule
 		/// <summary>The day of the week of a ScheduleDayOfWeek flag, as a number (Sunday 0).</summary>
 		internal int GetDay(ScheduleDayOfWeek day)
 		{
-			return (int)Utilities.a(day);
+			return (int)Utilities.ToDayOfWeek(day);
 		}
 
 		/// <summary>The ScheduleDayOfWeek flag of a date's day.</summary>
 		internal ScheduleDayOfWeek GetDayKey(DateTime date)
 		{
-			return Utilities.a(date.DayOfWeek);
+			return Utilities.ToScheduleDayOfWeek(date.DayOfWeek);
 		}
 
 		/// <summary>The position of a day of the week in the Schedule's week.</summary>

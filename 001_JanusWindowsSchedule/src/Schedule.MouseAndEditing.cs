@@ -514,7 +514,7 @@ namespace Janus.Windows.Schedule
 				}
 				editedAppointment = null;
 				Invalidate(true);
-				Utilities.a(this);
+				Utilities.SetFocus(this);
 			}
 		}
 
@@ -566,7 +566,7 @@ namespace Janus.Windows.Schedule
 				appointmentEditor.solteza_vTextbox.Text = text;
 				((TextBoxBase)appointmentEditor.solteza_vTextbox).SelectionStart = text.Length;
 				((TextBoxBase)appointmentEditor.solteza_vTextbox).ScrollToCaret();
-				Utilities.a(appointmentEditor.solteza_vTextbox);
+				Utilities.SetFocus(appointmentEditor.solteza_vTextbox);
 			}
 			else
 			{
@@ -592,7 +592,7 @@ namespace Janus.Windows.Schedule
 				}
 				else
 				{
-					Utilities.a(appointmentEditor.solteza_vTextbox);
+					Utilities.SetFocus(appointmentEditor.solteza_vTextbox);
 				}
 				return !validatingAppointmentTextEventArgs.Cancel;
 			}
@@ -1104,7 +1104,7 @@ namespace Janus.Windows.Schedule
 				{
 					mouseCaptured = true;
 					bool allowDrop = AllowDrop;
-					Utilities.a((Control)this, true);
+					Utilities.SetAllowDrop((Control)this, true);
 					autoScrollAnchor = System.Drawing.Point.Empty;
 					// DoDragDrop blocks until the drag ends. AllowDrop is saved before it and
 					// restored after it.
@@ -1115,7 +1115,7 @@ namespace Janus.Windows.Schedule
 						// example, (500 - (54 - 4)) / 90 gives 5.
 						DayColumns = (GetClientRight() - (dayAreaLeft - 4)) / lastGuideSpacing;
 					}
-					Utilities.a((Control)this, allowDrop);
+					Utilities.SetAllowDrop((Control)this, allowDrop);
 					Invalidate(true);
 					mouseCaptured = false;
 					mouseDownPoint = System.Drawing.Point.Empty;
@@ -1302,7 +1302,7 @@ namespace Janus.Windows.Schedule
 				((ScrollableBase)ownerDropDown).a(false);
 			}
 			ownerDropDown.Drop(bounds, this, visibleOwners, rowHeight);
-			Utilities.b(ownerDropDown, activate);
+			Utilities.SetCapture(ownerDropDown, activate);
 		}
 
 		/// <summary>

@@ -737,7 +737,7 @@ namespace Janus.Windows.Schedule
                             recurrencePattern.PatternStartDate = this.StartTime.Date;
 
                         if (recurrencePattern.DayOfWeek == ScheduleDayOfWeek.None)
-                            recurrencePattern.DayOfWeek = Utilities.a(this.StartTime.Date.DayOfWeek);
+                            recurrencePattern.DayOfWeek = Utilities.ToScheduleDayOfWeek(this.StartTime.Date.DayOfWeek);
 
                         if (recurrencePattern.StartTime == TimeSpan.Zero && recurrencePattern.EndTime == TimeSpan.Zero)
                         {

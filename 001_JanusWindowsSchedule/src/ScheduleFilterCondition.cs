@@ -714,31 +714,31 @@ namespace Janus.Windows.Schedule
                 case ConditionOperator.Equal:
                     // Only Equal passes the field's case-insensitivity flag, so NotEqual and the
                     // ordering operators may compare case differently.
-                    return Utilities.a(valueRow, value1, null, field.CompareIgnoreCase) == 0;
+                    return Utilities.Compare(valueRow, value1, null, field.CompareIgnoreCase) == 0;
                 case ConditionOperator.NotEqual:
-                    return Utilities.a(valueRow, value1, null) != 0;
+                    return Utilities.Compare(valueRow, value1, null) != 0;
                 case ConditionOperator.Between:
                     // Between includes both ends. For example, with values 1 and 5, both 1 and 5
                     // match and 6 does not. NotBetween is its exact complement.
-                    return (Utilities.a(valueRow, value1, null) >= 0) && Utilities.a(valueRow, value2, null) <= 0;
+                    return (Utilities.Compare(valueRow, value1, null) >= 0) && Utilities.Compare(valueRow, value2, null) <= 0;
                 case ConditionOperator.Contains:
-                    return Utilities.a(valueRow, value1);
+                    return Utilities.ContainsText(valueRow, value1);
                 case ConditionOperator.EndsWith:
-                    return Utilities.b(valueRow, value1);
+                    return Utilities.EndsWithText(valueRow, value1);
                 case ConditionOperator.BeginsWith:
-                    return Utilities.c(valueRow, value1);
+                    return Utilities.StartsWithText(valueRow, value1);
                 case ConditionOperator.GreaterThan:
-                    return Utilities.a(valueRow, value1, null) > 0;
+                    return Utilities.Compare(valueRow, value1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return Utilities.a(valueRow, value1, null) >= 0;
+                    return Utilities.Compare(valueRow, value1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return Utilities.a(valueRow, value1, null) < 0;
+                    return Utilities.Compare(valueRow, value1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return Utilities.a(valueRow, value1, null) <= 0;
+                    return Utilities.Compare(valueRow, value1, null) <= 0;
                 case ConditionOperator.NotBetween:
-                    return (Utilities.a(valueRow, value1, null) < 0) || (Utilities.a(valueRow, value2, null) > 0);
+                    return (Utilities.Compare(valueRow, value1, null) < 0) || (Utilities.Compare(valueRow, value2, null) > 0);
                 case ConditionOperator.NotContains:
-                    return !Utilities.a(valueRow, value1);
+                    return !Utilities.ContainsText(valueRow, value1);
                 // Operators not handled here make the condition fail.
                 default:
                     return false;

@@ -453,9 +453,9 @@ namespace Janus.Windows.Schedule
             // Converts and stores the values as the runtime type of the field value, so later
             // evaluations reuse the converted values. A field value that cannot be converted makes
             // Convert.ChangeType throw.
-            if (!Utilities.a(m_value1) && !Utilities.a(objectField))
+            if (!Utilities.IsNull(m_value1) && !Utilities.IsNull(objectField))
                 m_value1 = Convert.ChangeType(m_value1, objectField.GetType());
-            if (!Utilities.a(m_value2) && !Utilities.a(objectField))
+            if (!Utilities.IsNull(m_value2) && !Utilities.IsNull(objectField))
                 m_value2 = Convert.ChangeType(m_value2, objectField.GetType());
 
             switch (m_conditionOperator)
@@ -481,33 +481,33 @@ namespace Janus.Windows.Schedule
                     return true;
                 case ConditionOperator.Equal:
                     // Only Equal honours the field's CompareIgnoreCase setting.
-                    return (Utilities.a(objectField, m_value1, null, m_field.CompareIgnoreCase) == 0);
+                    return (Utilities.Compare(objectField, m_value1, null, m_field.CompareIgnoreCase) == 0);
                 case ConditionOperator.NotEqual:
-                    return (Utilities.a(objectField, m_value1, null) != 0);
+                    return (Utilities.Compare(objectField, m_value1, null) != 0);
                 case ConditionOperator.Between:
                     // Between includes both ends. For example, with values 1 and 5 a field value
                     // of 5 matches.
-                    return (Utilities.a(objectField, m_value1, null) >= 0 && Utilities.a(objectField, m_value2, null) <= 0);
+                    return (Utilities.Compare(objectField, m_value1, null) >= 0 && Utilities.Compare(objectField, m_value2, null) <= 0);
                 case ConditionOperator.Contains:
-                    return Utilities.a(objectField, m_value1);
+                    return Utilities.ContainsText(objectField, m_value1);
                 case ConditionOperator.EndsWith:
-                    return Utilities.b(objectField, m_value1);
+                    return Utilities.EndsWithText(objectField, m_value1);
                 case ConditionOperator.BeginsWith:
-                    return Utilities.c(objectField, m_value1);
+                    return Utilities.StartsWithText(objectField, m_value1);
                 case ConditionOperator.GreaterThan:
-                    return Utilities.a(objectField, m_value1, null) > 0;
+                    return Utilities.Compare(objectField, m_value1, null) > 0;
                 case ConditionOperator.GreaterThanOrEqualTo:
-                    return Utilities.a(objectField, m_value1, null) >= 0;
+                    return Utilities.Compare(objectField, m_value1, null) >= 0;
                 case ConditionOperator.LessThan:
-                    return Utilities.a(objectField, m_value1, null) < 0;
+                    return Utilities.Compare(objectField, m_value1, null) < 0;
                 case ConditionOperator.LessThanOrEqualTo:
-                    return Utilities.a(objectField, m_value1, null) <= 0;
+                    return Utilities.Compare(objectField, m_value1, null) <= 0;
                 case ConditionOperator.NotBetween:
                     // NotBetween matches only values outside both ends, the exact opposite of
                     // Between.
-                    return Utilities.a(objectField, m_value1, null) < 0 || Utilities.a(objectField, m_value2, null) > 0;
+                    return Utilities.Compare(objectField, m_value1, null) < 0 || Utilities.Compare(objectField, m_value2, null) > 0;
                 case ConditionOperator.NotContains:
-                    return (!Utilities.a(objectField, m_value1));
+                    return (!Utilities.ContainsText(objectField, m_value1));
             }
 
             // Any operator not listed above never matches.

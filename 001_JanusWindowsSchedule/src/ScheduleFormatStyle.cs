@@ -1653,21 +1653,21 @@ namespace Janus.Windows.Schedule
 					{
                         // The time navigator and header differ only in gradient direction:
                         // horizontal for the navigator, vertical for the header.
-                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.a(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.27f);
+                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.27f);
 						this.defaultBackColorGradient = SystemColors.Control;
 						this.defaultGradientMode = BackgroundGradientMode.Horizontal;
 						break;
 					}
 					case PredefinedStyle.Header:
 					{
-                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.a(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.27f);
+                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.BlendColors(System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window, 0.27f);
 						this.defaultBackColorGradient = SystemColors.Control;
 						this.defaultGradientMode = BackgroundGradientMode.Vertical;
 						break;
 					}
 					case PredefinedStyle.Selected:
 					{
-                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.a(System.Drawing.SystemColors.Highlight, System.Drawing.SystemColors.Window, 0.5f);
+                        this.defaultBackColor = Janus.Windows.Schedule.Utilities.BlendColors(System.Drawing.SystemColors.Highlight, System.Drawing.SystemColors.Window, 0.5f);
 						// Selected styles force a Solid default mode, so IsGradient stays false
 						// unless a gradient mode is set explicitly.
 						this.defaultGradientMode = BackgroundGradientMode.Solid;

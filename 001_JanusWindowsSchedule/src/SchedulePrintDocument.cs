@@ -1158,7 +1158,7 @@ namespace Janus.Windows.Schedule
 			format.LineAlignment = StringAlignment.Center;
 			format.Trimming = StringTrimming.EllipsisCharacter;
 			if(grayShading == false)
-				Utilities.a(g, Pens.Black, headerPlacement);
+				Utilities.DrawBorder(g, Pens.Black, headerPlacement);
 			else
 			{
 				Brush b = headerStyle.GetBackgroundBrush(headerPlacement);
@@ -1330,9 +1330,9 @@ namespace Janus.Windows.Schedule
 				allDayStyle.DisposeResources();
 			}
 			if(grayShading)
-				Utilities.a(g, SystemPens.ControlDark, frame);
+				Utilities.DrawBorder(g, SystemPens.ControlDark, frame);
 			else
-				Utilities.a(g, Pens.Black, frame);
+				Utilities.DrawBorder(g, Pens.Black, frame);
 		}
 
 		private DayHeader GetDateHeader(DayViewHeaderArea headers, DateTime date)

@@ -758,7 +758,7 @@ namespace Janus.Windows.Schedule
 		internal SolidBrush GetHoverBrushCaptured()
 		{
 			if (this.hoverBlendBrushCaptured == null)
-				this.hoverBlendBrushCaptured = new SolidBrush(Utilities.a(this.hoverBlendColor, this.hoverBaseColor, this.hoverSelectedBlend));
+				this.hoverBlendBrushCaptured = new SolidBrush(Utilities.BlendColors(this.hoverBlendColor, this.hoverBaseColor, this.hoverSelectedBlend));
 
 			return this.hoverBlendBrushCaptured;
 		}
@@ -825,16 +825,16 @@ namespace Janus.Windows.Schedule
 				switch (this.buttonAppearance)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 					case Appearance.Light3D:
 					case Appearance.PopUp:
-						rect = Utilities.a(g, this, rect, BorderStyle.SunkenLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.SunkenLight3D);
 						break;
 					case Appearance.Flat:
 					case Appearance.FlatBorderless:
 						backBrush = this.GetBackgroundGradientBrush();
-						rect = Utilities.a(g, this.GetHoverPenBaseColor(), rect);
+						rect = Utilities.DrawBorder(g, this.GetHoverPenBaseColor(), rect);
 						break;
 				}
 			}
@@ -843,36 +843,36 @@ namespace Janus.Windows.Schedule
 				switch (this.buttonAppearance)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this, rect, BorderStyle.Raised);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.Raised);
 						break;
 					case Appearance.Light3D:
-						rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						break;
 					case Appearance.FlatBorderless:
 						if (enabled)
 						{
-							rect = Utilities.a(g, this.GetHoverPenBaseColor(), rect);
+							rect = Utilities.DrawBorder(g, this.GetHoverPenBaseColor(), rect);
 							backBrush = this.GetHoverBrush();
 						}
 						break;
 					case Appearance.Flat:
 						if (enabled)
 						{
-							rect = Utilities.a(g, this.GetHoverPenBaseColor(), rect);
+							rect = Utilities.DrawBorder(g, this.GetHoverPenBaseColor(), rect);
 							backBrush = this.GetHoverBrush();
 						}
 						else if (this.owner != null)
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						else
-							rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 					case Appearance.PopUp:
 						if (enabled)
-							rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+							rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						else if (this.owner != null)
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						else
-							rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 				}
 			}
@@ -893,15 +893,15 @@ namespace Janus.Windows.Schedule
 				switch (tmpStyle)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 					case Appearance.Light3D:
 					case Appearance.PopUp:
-						rect = Utilities.a(g, this, rect, BorderStyle.SunkenLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.SunkenLight3D);
 						break;
 					case Appearance.Flat:
 					case Appearance.FlatBorderless:
-						rect = Utilities.a(g, this.GetLightLightPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 				}
 			}
@@ -910,26 +910,26 @@ namespace Janus.Windows.Schedule
 				switch (tmpStyle)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this, rect, BorderStyle.Raised);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.Raised);
 						break;
 					case Appearance.Light3D:
-						rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						break;
 					case Appearance.FlatBorderless:
 						if (enabled)
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 					case Appearance.Flat:
 						if (enabled)
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						else
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 					case Appearance.PopUp:
 						if (enabled)
-							rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+							rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						else
-							rect = Utilities.a(g, this.GetControlDarkDarkPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetControlDarkDarkPen(), rect);
 						break;
 				}
 			}
@@ -966,14 +966,14 @@ namespace Janus.Windows.Schedule
 				switch (tmpStyle)
 				{
 					case Appearance.Flat:
-						rect = Utilities.a(g, this.GetLightLightPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 					case Appearance.Regular:
-						rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 					case Appearance.Light3D:
 					case Appearance.PopUp:
-						rect = Utilities.a(g, this, rect, BorderStyle.SunkenLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.SunkenLight3D);
 						break;
 				}
 			}
@@ -983,22 +983,22 @@ namespace Janus.Windows.Schedule
 				switch (tmpStyle)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this, rect, BorderStyle.Raised);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.Raised);
 						break;
 					case Appearance.Light3D:
-						rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						break;
 					case Appearance.Flat:
 						if (enabled)
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						else
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 					case Appearance.PopUp:
 						if (enabled)
-							rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+							rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						else
-							rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 				}
 			}
@@ -1044,14 +1044,14 @@ namespace Janus.Windows.Schedule
 				{
 					case Appearance.Flat:
 						backBrush = this.GetBackgroundGradientBrush();
-						rect = Utilities.a(g, this.GetLightLightPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 						break;
 					case Appearance.Regular:
-						rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+						rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 					case Appearance.Light3D:
 					case Appearance.PopUp:
-						rect = Utilities.a(g, this, rect, BorderStyle.SunkenLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.SunkenLight3D);
 						break;
 				}
 			}
@@ -1060,23 +1060,23 @@ namespace Janus.Windows.Schedule
 				switch (buttonStyle)
 				{
 					case Appearance.Regular:
-						rect = Utilities.a(g, this, rect, BorderStyle.Raised);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.Raised);
 						break;
 					case Appearance.Light3D:
-						rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+						rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						break;
 					case Appearance.Flat:
 						if (enabled)
 						{
-							rect = Utilities.a(g, this.GetLightLightPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetLightLightPen(), rect);
 							backBrush = this.GetHoverBrush();
 						}
 						break;
 					case Appearance.PopUp:
 						if (enabled)
-							rect = Utilities.a(g, this, rect, BorderStyle.RaisedLight3D);
+							rect = Utilities.DrawBorder(g, this, rect, BorderStyle.RaisedLight3D);
 						else
-							rect = Utilities.a(g, this.GetControlDarkPen(), rect);
+							rect = Utilities.DrawBorder(g, this.GetControlDarkPen(), rect);
 						break;
 				}
 			}

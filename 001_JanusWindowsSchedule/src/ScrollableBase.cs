@@ -345,18 +345,18 @@ namespace Janus.Windows.Schedule
 				if ((this._visualStyleAreas.ControlBorderStyle == VisualStyle.Office2003) || this._visualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == VisualStyle.Office2003)
 				{
 					Pen shadow3DLight = new Pen(data.n);					
-					r = Utilities.a(g, shadow3DLight, r);
+					r = Utilities.DrawBorder(g, shadow3DLight, r);
 					shadow3DLight.Dispose();
 					shadow3DLight = null;
 				}
 				else
 				{						
-					r = Utilities.a(g, data.e(), r);
-					Utilities.a(g, SystemPens.ControlLightLight, r);
+					r = Utilities.DrawBorder(g, data.e(), r);
+					Utilities.DrawBorder(g, SystemPens.ControlLightLight, r);
 				}
 			}
 			else
-				Utilities.a(g, ScrollBarStyle, r, this.ControlBorderStyle);
+				Utilities.DrawBorder(g, ScrollBarStyle, r, this.ControlBorderStyle);
 		}
 
 		/// <summary>

@@ -189,7 +189,7 @@ namespace Janus.Windows.Schedule
 				p_rcWindow.Height	-= 4;
 			}
 
-			p_rcWindow = Utilities.a(p_Dc, SystemPens.ControlDarkDark, p_rcWindow);
+			p_rcWindow = Utilities.DrawBorder(p_Dc, SystemPens.ControlDarkDark, p_rcWindow);
 
 			sf.Alignment		= StringAlignment.Near;
 			sf.LineAlignment	= StringAlignment.Center;
@@ -260,7 +260,7 @@ namespace Janus.Windows.Schedule
 			{
 				IntPtr hWnd		= IntPtr.Zero;
 				IntPtr hDC 		= NativeMethods.GetDC(hWnd);
-				Graphics dc		= Utilities.a(hDC);
+				Graphics dc		= Utilities.GraphicsFromHdc(hDC);
 
 				SizeF sz		= dc.MeasureString(m_strTipText, font, 0);
 
@@ -277,7 +277,7 @@ namespace Janus.Windows.Schedule
 				{
 					IntPtr hWnd = IntPtr.Zero;
 					IntPtr hDC = NativeMethods.GetDC(hWnd);
-					Graphics dc = Utilities.a(hDC);
+					Graphics dc = Utilities.GraphicsFromHdc(hDC);
 
 					_mszRealTipWindow.Height = (int)dc.MeasureString(m_strTipText, font, _mszRealTipWindow.Width).Height + 1;
 					dc.Dispose();
@@ -691,7 +691,7 @@ namespace Janus.Windows.Schedule
 			// whole window.
 			Rectangle rect =  new Rectangle(0, 0, wrect.right - wrect.left, wrect.bottom - wrect.top);
 
-			Graphics dc			= Utilities.a(dcPaint);
+			Graphics dc			= Utilities.GraphicsFromHdc(dcPaint);
 			// Drawing goes off-screen first to avoid flicker.
 			Bitmap p_Bmp		= new Bitmap(rect.Width, rect.Height);
 			Graphics dcImage	= Graphics.FromImage(p_Bmp);

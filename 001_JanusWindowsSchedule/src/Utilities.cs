@@ -14,7 +14,7 @@ namespace Janus.Windows.Schedule
 {
     internal class Utilities
     {
-        internal static Graphics a(IntPtr hdc)
+        internal static Graphics GraphicsFromHdc(IntPtr hdc)
         {
             UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
             uiPermission.Assert();
@@ -28,7 +28,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        internal static void a(Control control, bool allowDrop)
+        internal static void SetAllowDrop(Control control, bool allowDrop)
         {
             UIPermission uiPermission = new UIPermission(UIPermissionClipboard.AllClipboard);
             uiPermission.Assert();
@@ -42,7 +42,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        internal static void b(Control control, bool capture)
+        internal static void SetCapture(Control control, bool capture)
         {
             UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
             uiPermission.Assert();
@@ -56,7 +56,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        internal static void a(Control control)
+        internal static void SetFocus(Control control)
         {
             UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
             uiPermission.Assert();
@@ -70,7 +70,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        internal static Control azd(Control control)
+        internal static Control GetParent(Control control)
         {
             UIPermission uiPermission = new UIPermission(UIPermissionWindow.AllWindows);
             uiPermission.Assert();
@@ -84,7 +84,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        public static Bitmap a(string resourceName)
+        public static Bitmap LoadBitmap(string resourceName)
         {
             try
             {
@@ -102,9 +102,9 @@ namespace Janus.Windows.Schedule
         /// Moves forward up to seven days to the first day allowed by daysOfWeek, counting from the
         /// weekday of referenceDate. If nothing matches, date is returned unchanged.
         /// </summary>
-        public static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, DateTime referenceDate)
+        public static DateTime NextAllowedDay(DateTime date, ScheduleDayOfWeek daysOfWeek, DateTime referenceDate)
         {
-            DayOfWeek dayOfWeek1 = a(daysOfWeek, (int)referenceDate.DayOfWeek);
+            DayOfWeek dayOfWeek1 = FirstAllowedDayOfWeek(daysOfWeek, (int)referenceDate.DayOfWeek);
             DateTime dateTime = date;
             for (int index = 0; index < 8; ++index)
             {
@@ -116,7 +116,7 @@ namespace Janus.Windows.Schedule
             return date;
         }
 
-        internal static DayOfWeek a(ScheduleDayOfWeek day)
+        internal static DayOfWeek ToDayOfWeek(ScheduleDayOfWeek day)
         {
             switch (day)
             {
@@ -143,19 +143,19 @@ namespace Janus.Windows.Schedule
         /// Returns the first day in daysOfWeek from startDay onward, wrapping past Saturday to
         /// Sunday. An empty mask gives Sunday.
         /// </summary>
-        internal static DayOfWeek a(ScheduleDayOfWeek daysOfWeek, int startDay)
+        internal static DayOfWeek FirstAllowedDayOfWeek(ScheduleDayOfWeek daysOfWeek, int startDay)
         {
             for (int index = startDay; index < 7; ++index)
             {
                 DayOfWeek dayOfWeek = (DayOfWeek)index;
-                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dayOfWeek);
+                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.ToScheduleDayOfWeek(dayOfWeek);
                 if ((daysOfWeek & scheduleDayOfWeek) != 0)
                     return dayOfWeek;
             }
             for (int index = 0; index < startDay; ++index)
             {
                 DayOfWeek dayOfWeek = (DayOfWeek)index;
-                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dayOfWeek);
+                ScheduleDayOfWeek scheduleDayOfWeek = Utilities.ToScheduleDayOfWeek(dayOfWeek);
                 if ((daysOfWeek & scheduleDayOfWeek) != 0)
                     return dayOfWeek;
             }
@@ -166,9 +166,9 @@ namespace Janus.Windows.Schedule
         /// Moves back up to seven days to the allowed day found from the weekday of date. Because
         /// that search starts at date's own weekday, a flagged date returns itself.
         /// </summary>
-        public static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek)
+        public static DateTime PreviousAllowedDay(DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
-            DayOfWeek dayOfWeek1 = a(daysOfWeek, (int)date.DayOfWeek);
+            DayOfWeek dayOfWeek1 = FirstAllowedDayOfWeek(daysOfWeek, (int)date.DayOfWeek);
             DateTime dateTime = date;
             for (int index = 0; index < 8; ++index)
             {
@@ -186,19 +186,19 @@ namespace Janus.Windows.Schedule
         /// and a Wednesday weekDate, the week starts on the Monday two days earlier and ends on the
         /// Sunday that follows.
         /// </summary>
-        internal static bool a(DateTime weekDate, DateTime date, ScheduleDayOfWeek daysOfWeek)
+        internal static bool IsBeforeNextWeek(DateTime weekDate, DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
-            DateTime nextWeekStart = Utilities.a(weekDate, daysOfWeek).AddDays(7.0);
+            DateTime nextWeekStart = Utilities.PreviousAllowedDay(weekDate, daysOfWeek).AddDays(7.0);
             DateTime day = date.Date;
             return nextWeekStart.Date > day;
         }
 
         /// <summary>
         /// Finds the date in the month of date that is the given occurrence of a day in daysOfWeek.
-        /// Days that fall in the same week as the last counted day, per Utilities.a(weekDate, date,
-        /// weekDays), share one count, so several flagged days in one week count once.
+        /// Days that fall in the same week as the last counted day, per IsBeforeNextWeek(weekDate,
+        /// date, weekDays), share one count, so several flagged days in one week count once.
         /// </summary>
-        internal static DateTime a(DateTime date, ScheduleDayOfWeek daysOfWeek, OccurrenceInMonth occurrence, ScheduleDayOfWeek weekDays)
+        internal static DateTime GetOccurrenceInMonth(DateTime date, ScheduleDayOfWeek daysOfWeek, OccurrenceInMonth occurrence, ScheduleDayOfWeek weekDays)
         {
             int count = 0;
             DateTime firstOfMonth = new DateTime(date.Year, date.Month, 1);
@@ -213,11 +213,11 @@ namespace Janus.Windows.Schedule
             for (int days = 0; days < daysInMonth; ++days)
             {
                 date = firstOfMonth.AddDays((double)days);
-                if ((Utilities.a(date.DayOfWeek) & daysOfWeek) != 0)
+                if ((Utilities.ToScheduleDayOfWeek(date.DayOfWeek) & daysOfWeek) != 0)
                 {
                     // A new count starts only on the first match or once the date reaches seven
                     // days past the week start of the last counted day.
-                    if (lastCounted == DateTime.MinValue || !Utilities.a(lastCounted, date, weekDays))
+                    if (lastCounted == DateTime.MinValue || !Utilities.IsBeforeNextWeek(lastCounted, date, weekDays))
                     {
                         ++count;
                         lastCounted = date;
@@ -246,7 +246,7 @@ namespace Janus.Windows.Schedule
         /// returns the count as an occurrence. The bound uses &lt;=, so when date is not flagged
         /// the count also includes the first day of the next month if that day is flagged.
         /// </summary>
-        internal static OccurrenceInMonth aze(DateTime date, ScheduleDayOfWeek daysOfWeek)
+        internal static OccurrenceInMonth CountOccurrenceInMonth(DateTime date, ScheduleDayOfWeek daysOfWeek)
         {
             int count = 0;
             DateTime firstOfMonth = new DateTime(date.Year, date.Month, 1);
@@ -254,7 +254,7 @@ namespace Janus.Windows.Schedule
             for (int days = 0; days <= daysInMonth; ++days)
             {
                 DateTime day = firstOfMonth.AddDays((double)days);
-                if ((Utilities.a(day.DayOfWeek) & daysOfWeek) != 0)
+                if ((Utilities.ToScheduleDayOfWeek(day.DayOfWeek) & daysOfWeek) != 0)
                 {
                     ++count;
                     if (day == date.Date)
@@ -264,7 +264,7 @@ namespace Janus.Windows.Schedule
             return (OccurrenceInMonth)count;
         }
 
-        internal static ScheduleDayOfWeek a(DayOfWeek dayOfWeek)
+        internal static ScheduleDayOfWeek ToScheduleDayOfWeek(DayOfWeek dayOfWeek)
         {
             switch (dayOfWeek)
             {
@@ -291,10 +291,10 @@ namespace Janus.Windows.Schedule
         /// daysOfWeek occurrence.
         /// Used for determining whether a appointment is within work hours.
         /// </summary>
-        public static bool a(DateRange dateRange, ScheduleDayOfWeek daysOfWeek, TimeSpan workTimeStart, TimeSpan workTimeEnd)
+        public static bool IsWithinWorkHours(DateRange dateRange, ScheduleDayOfWeek daysOfWeek, TimeSpan workTimeStart, TimeSpan workTimeEnd)
         {
             // Only the start day's weekday is checked against daysOfWeek.
-            ScheduleDayOfWeek scheduleDayOfWeek = Utilities.a(dateRange.Start.DayOfWeek);
+            ScheduleDayOfWeek scheduleDayOfWeek = Utilities.ToScheduleDayOfWeek(dateRange.Start.DayOfWeek);
             if ((daysOfWeek & scheduleDayOfWeek) != 0)
             {
                 // A range of one day or longer counts as within work hours without any time check.
@@ -318,7 +318,7 @@ namespace Janus.Windows.Schedule
         /// startAlpha + alphaStep*i down to alphaFade less, and negative values are floored at 0.
         /// For example, with start 100, step -20 and fade 50, the third line fades from 60 to 10.
         /// </summary>
-        public static void a(Graphics graphics, Point location, int startAlpha, int alphaStep, Color color, int alphaFade)
+        public static void DrawShadowCorner(Graphics graphics, Point location, int startAlpha, int alphaStep, Color color, int alphaFade)
         {
             Size size = new Size(6, 6);
             if (size.Width <= 0 || size.Height <= 0)
@@ -351,7 +351,7 @@ namespace Janus.Windows.Schedule
         /// Draws a 1-pixel frame inside bounds and returns bounds shrunk by 1 on each side, so
         /// content drawn afterwards does not cover the frame.
         /// </summary>
-        public static Rectangle a(Graphics graphics, Pen pen, Rectangle bounds)
+        public static Rectangle DrawBorder(Graphics graphics, Pen pen, Rectangle bounds)
         {
             graphics.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
             graphics.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
@@ -366,13 +366,13 @@ namespace Janus.Windows.Schedule
         /// and Sunken add a second inner ring, so they shrink bounds by 2; the other styles shrink
         /// it by 1.
         /// </summary>
-        public static Rectangle a(Graphics graphics, ScrollBarStyle style, Rectangle bounds, BorderStyle borderStyle)
+        public static Rectangle DrawBorder(Graphics graphics, ScrollBarStyle style, Rectangle bounds, BorderStyle borderStyle)
         {
             if (style == null || borderStyle == BorderStyle.None)
                 return bounds;
             Pen pen = (Pen)null;
             if (borderStyle == BorderStyle.Flat)
-                return Utilities.a(graphics, style.GetControlDarkPen(), bounds);
+                return Utilities.DrawBorder(graphics, style.GetControlDarkPen(), bounds);
             switch (borderStyle)
             {
                 case BorderStyle.RaisedLight3D:
@@ -424,7 +424,7 @@ namespace Janus.Windows.Schedule
         /// Tiles the image from the top-left corner of bounds. The last row and column can extend
         /// past bounds, and clipRectangle is not used.
         /// </summary>
-        public static void a(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        public static void DrawImageTiled(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
         {
             int x1 = bounds.X;
             for (int y = bounds.Y; y < bounds.Bottom; y += image.Height)
@@ -441,7 +441,7 @@ namespace Janus.Windows.Schedule
         /// Centres the image in bounds at its own size. An image larger than bounds gets a negative
         /// offset.
         /// </summary>
-        public static void b(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        public static void DrawImageCentered(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
         {
             int x = bounds.X + (bounds.Width - image.Width) / 2;
             int y = bounds.Y + (bounds.Height - image.Height) / 2;
@@ -449,7 +449,7 @@ namespace Janus.Windows.Schedule
             graphics.DrawImage(image, rectangle, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel);
         }
 
-        public static void c(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
+        public static void DrawImageStretched(Graphics graphics, Image image, Rectangle bounds, Rectangle clipRectangle)
         {
             graphics.DrawImage(image, bounds, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel);
         }
@@ -458,7 +458,7 @@ namespace Janus.Windows.Schedule
         /// Builds the display name for a designer item. Unknown types fall back to the first string
         /// assigned.
         /// </summary>
-        public static string a(Schedule ownerSchedule, object component)
+        public static string GetDesignerName(Schedule ownerSchedule, object component)
         {
             string str = global::b.a("");
             if (component is Schedule)
@@ -510,16 +510,16 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Treats both null and DBNull as empty.
         /// </summary>
-        public static bool a(object value)
+        public static bool IsNull(object value)
         {
             if (value == null || Convert.IsDBNull(value))
                 return true;
             return false;
         }
 
-        public static int a(object value1, object value2, IComparer comparer)
+        public static int Compare(object value1, object value2, IComparer comparer)
         {
-            return Utilities.a(value1, value2, comparer, true);
+            return Utilities.Compare(value1, value2, comparer, true);
         }
 
         /// <summary>
@@ -528,7 +528,7 @@ namespace Janus.Windows.Schedule
         /// <returns>  -1: value1 is less than value2,
         ///             0: value1 is equal to value2,
         ///             1: value1 is greater than value2.</returns>
-        public static int a(object value1, object value2, IComparer comparer, bool ignoreCase)
+        public static int Compare(object value1, object value2, IComparer comparer, bool ignoreCase)
         {
             // DBNull is treated as null. Null sorts before any value, and two nulls are equal. A
             // value that is not IComparable and differs from the other counts as greater. Any
@@ -577,7 +577,7 @@ namespace Janus.Windows.Schedule
         /// Case-insensitive substring test. A value that is not a string never matches. ToUpper
         /// uses the current culture.
         /// </summary>
-        public static bool a(object text, object value)
+        public static bool ContainsText(object text, object value)
         {
             if (!(text is string) || !(value is string))
                 return false;
@@ -588,7 +588,7 @@ namespace Janus.Windows.Schedule
             return false;
         }
 
-        public static bool b(object text, object value)
+        public static bool EndsWithText(object text, object value)
         {
             if (!(text is string) || !(value is string))
                 return false;
@@ -597,7 +597,7 @@ namespace Janus.Windows.Schedule
             return ((string)text).EndsWith((string)value);
         }
 
-        public static bool c(object text, object value)
+        public static bool StartsWithText(object text, object value)
         {
             if (!(text is string) || !(value is string))
                 return false;
@@ -616,7 +616,7 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Blends two colors using the specified alpha blending.
         /// </summary>
-        public static Color a(Color color1, Color color2, float alpha)
+        public static Color BlendColors(Color color1, Color color2, float alpha)
         {
             // alpha is the weight given to color1. For example, with alpha 0.25, R values of 200
             // and 100 give 125. The result is always opaque, and Color.Empty on either side

@@ -159,7 +159,7 @@ namespace Janus.Windows.Schedule.Design {
 			// The preview box is 18 pixels wide and 2 pixels shorter than the row, leaving a
 			// 1-pixel margin; the text starts just to its right.
 			Rectangle drawRectangle = new Rectangle(itemRectangle.Left+1, itemRectangle.Top+1, 18, itemRectangle.Height-2);
-			drawRectangle = Utilities.a(g, SystemPens.WindowFrame, drawRectangle);
+			drawRectangle = Utilities.DrawBorder(g, SystemPens.WindowFrame, drawRectangle);
 			g.FillRectangle(SystemBrushes.Window, drawRectangle);
 			string theString = "";
 			

@@ -175,15 +175,15 @@ namespace Janus.Windows.Schedule.Design
             return node;
         }
         private TreeNode CreateStyleNode(ScheduleFormatStyle value) {
-            TreeNode node = new TreeNode(Utilities.a(schedule, value), 5, 5);
+            TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 5, 5);
             return node;
         }
         private TreeNode CreateStoredFiltersNode(ScheduleStoredFilterCollection value) {
-            TreeNode node = new TreeNode(Utilities.a(schedule, value), 7, 7);
+            TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 7, 7);
             return node;
         }
         private TreeNode CreateOwnersNode(ScheduleAppointmentOwnerCollection value) {
-            TreeNode node = new TreeNode(Utilities.a(schedule, value), 6, 6);
+            TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 6, 6);
             return node;
         }
         /// <summary>
@@ -192,7 +192,7 @@ namespace Janus.Windows.Schedule.Design
         /// </summary>
         private TreeNode CreateScheduleNode(Schedule value) {
             try {
-                TreeNode node = new TreeNode(Utilities.a(schedule, value), 0, 0);
+                TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 0, 0);
                 node.Nodes.Add(CreateNode(value.Fields));
                 node.Nodes.Add(CreateNode(value.FormatConditions));
                 node.Nodes.Add(CreateNode(value.Owners));
@@ -239,11 +239,11 @@ namespace Janus.Windows.Schedule.Design
             return node;
         }
         private TreeNode CreateFieldsNode(ScheduleFieldCollection value) {
-            TreeNode node = new TreeNode(Utilities.a(schedule, value), 1, 1);
+            TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 1, 1);
             return node;
         }
         private TreeNode CreateFormatConditionsNode(ScheduleFormatConditionCollection value) {
-            TreeNode node = new TreeNode(Utilities.a(schedule, value), 2, 2);
+            TreeNode node = new TreeNode(Utilities.GetDesignerName(schedule, value), 2, 2);
             return node;
         }
         private void InitializeComponent() {

@@ -70,7 +70,7 @@ namespace Janus.Windows.Schedule.EditControls
 
          // Paint border
 
-         Utilities.a( e.Graphics, SystemPens.ControlDark, bounds );
+         Utilities.DrawBorder( e.Graphics, SystemPens.ControlDark, bounds );
 
          bounds.Inflate( -4, -4 );
 

@@ -129,7 +129,7 @@ namespace Janus.Windows.Schedule.EditControls
 						{
 							// The first item comparing equal wins. When nothing matches, the
 							// previous index is kept and SelectedIndexChanged is not raised.
-							if (Utilities.a(_items[i], value, null) == 0)
+							if (Utilities.Compare(_items[i], value, null) == 0)
 							{
 								SelectedIndex = i;
 								break;
