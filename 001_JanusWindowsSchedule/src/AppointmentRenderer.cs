@@ -1625,7 +1625,7 @@ namespace Janus.Windows.Schedule
 			}
 			// Only one balloon or tooltip is created at a time. Later moves do nothing until
 			// DisposeToolTip clears it.
-			if (ThemeRenderer.c())
+			if (ThemeRenderer.CanUseBalloon())
 			{
 				//-->UseTooltipBalloon:
 				if (this.balloon == null)

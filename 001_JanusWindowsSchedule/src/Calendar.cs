@@ -1188,7 +1188,7 @@ namespace Janus.Windows.Schedule
 
 				// The Office2003 look applies only when themes are on and the helper reports it
 				// active. Changing it resizes the whole layout through UseOffice2003.
-				if (this.useThemes && ThemeRenderer.a(this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003))
+				if (this.useThemes && ThemeRenderer.IsThemeActive(this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003))
 					this.UseOffice2003 = true;
 				else
 					this.UseOffice2003 = false;

@@ -447,7 +447,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>True when the area is drawn with the visual styles of the system.</summary>
 		internal bool HasVisualThemes(ThemedArea area)
 		{
-			return (this.ThemedAreas & area) != 0 && ThemeRenderer.a(this.VisualStyle == VisualStyle.Office2003);
+			return (this.ThemedAreas & area) != 0 && ThemeRenderer.IsThemeActive(this.VisualStyle == VisualStyle.Office2003);
 		}
 
 		internal bool IsAreaControlByTheme(ThemedArea area) { return this.HasVisualThemes(area); }
@@ -522,7 +522,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>True when the system draws with visual styles.</summary>
 		internal bool IsWindowsXPSupported
 		{
-			get { return ThemeRenderer.a(); }
+			get { return ThemeRenderer.IsXPThemeActive(); }
 		}
 
 		internal bool IsGrouped() { return this.GroupsByOwner(); }

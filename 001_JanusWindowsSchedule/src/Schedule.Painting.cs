@@ -705,7 +705,7 @@ namespace Janus.Windows.Schedule
         {
             // The effect bitmaps are loaded once from embedded resources, with magenta made
             // transparent. The result is cached, and null is returned when theming is off.
-            if (ThemedAreas != ThemedArea.None && ThemeRenderer.a(this.VisualStyle == VisualStyle.Office2003))
+            if (ThemedAreas != ThemedArea.None && ThemeRenderer.IsThemeActive(this.VisualStyle == VisualStyle.Office2003))
             {
                 if (uiEffects == null)
                 {
@@ -810,7 +810,7 @@ namespace Janus.Windows.Schedule
 			}				
 
 			// The effect bitmaps are created here too, so they exist before the caption is drawn.
-			if (this.ThemedAreas != ThemedArea.None && ThemeRenderer.a(this.VisualStyle == VisualStyle.Office2003))
+			if (this.ThemedAreas != ThemedArea.None && ThemeRenderer.IsThemeActive(this.VisualStyle == VisualStyle.Office2003))
 			{
 				this.AllowVisualStyles = true;
 				if (this.uiEffects == null)

@@ -416,7 +416,7 @@ namespace Janus.Windows.Schedule
 							useOffice2003 = true;
 						else if (calendar != null && calendar.VisualStyle == VisualStyle.Office2003)
 							useOffice2003 = true;
-						if (ThemeRenderer.a(useOffice2003))
+						if (ThemeRenderer.IsThemeActive(useOffice2003))
 						{
 							if (schedule != null && schedule.ThemedAreas != ThemedArea.None ||
 								calendar != null && calendar.UseThemes) 

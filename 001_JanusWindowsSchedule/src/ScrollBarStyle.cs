@@ -100,7 +100,7 @@ namespace Janus.Windows.Schedule
 		{
 			// With no owner the style always counts as themed; otherwise both the owner's
 			// ScrollBars themed area and an active theme are needed.
-			return this.owner == null || ((this.owner.ThemedAreas & ThemedArea.ScrollBars) != 0 && ThemeRenderer.a(false));
+			return this.owner == null || ((this.owner.ThemedAreas & ThemedArea.ScrollBars) != 0 && ThemeRenderer.IsThemeActive(false));
 		}
 
 		private void CheckColorArgument(Color value)

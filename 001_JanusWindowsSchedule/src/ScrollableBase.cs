@@ -313,7 +313,7 @@ namespace Janus.Windows.Schedule
 		{
 			// A themed border takes 1 pixel for Office2003 and 2 otherwise. Unthemed borders use
 			// their own width: 1 for light or flat, 2 for full 3D, and 0 for None.
-			if ((this._themedAreas & ThemedArea.ControlBorder) != 0 && ThemeRenderer.a(this.VisualStyle == VisualStyle.Office2003) && this.BorderStyle != BorderStyle.None)
+			if ((this._themedAreas & ThemedArea.ControlBorder) != 0 && ThemeRenderer.IsThemeActive(this.VisualStyle == VisualStyle.Office2003) && this.BorderStyle != BorderStyle.None)
 			{
 				if ((this._visualStyleAreas.ControlBorderStyle == VisualStyle.Office2003) || this._visualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == VisualStyle.Office2003)
 					this._indent = 1;

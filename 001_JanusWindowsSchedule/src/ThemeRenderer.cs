@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
         /// True only when themes are available and active and the theme base colour is one of the
         /// three recognised palettes; any exception gives false.
         /// </summary>
-        public static bool a()
+        public static bool IsXPThemeActive()
         {
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
@@ -21,7 +21,7 @@ namespace Janus.Windows.Schedule
                 {
                     return false;
                 }
-                if (d())
+                if (IsThemingEnabled())
                 {
                     IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᓞᓝᓝᓘᓗ"));
                     int col = NativeMethods.GetThemeSysColor(intPtr, 13);
@@ -59,20 +59,20 @@ namespace Janus.Windows.Schedule
         /// With strictCheck set, this applies the stricter palette check; otherwise any active theme is
         /// enough.
         /// </summary>
-        public static bool a(bool strictCheck)
+        public static bool IsThemeActive(bool strictCheck)
         {
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
             {
                 if (strictCheck)
                 {
-                    return ThemeRenderer.a();
+                    return ThemeRenderer.IsXPThemeActive();
                 }
                 if (!OSFeature.Feature.IsPresent(OSFeature.Themes))
                 {
                     return false;
                 }
-                if (d())
+                if (IsThemingEnabled())
                 {
                     return true;
                 }
@@ -92,7 +92,7 @@ namespace Janus.Windows.Schedule
         /// Needs layered-window support and a value of at least 16 from the device query at index
         /// 12; otherwise it returns false.
         /// </summary>
-        public static bool b()
+        public static bool CanUseLayeredWindows()
         {
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
@@ -120,7 +120,7 @@ namespace Janus.Windows.Schedule
             }
         }
 
-        public static bool c()
+        public static bool CanUseBalloon()
         {
             new SecurityPermission(SecurityPermissionFlag.UnmanagedCode).Assert();
             try
@@ -140,7 +140,7 @@ namespace Janus.Windows.Schedule
         /// <summary>
         /// Bit 1 of the returned flags must be set, and the second check is then also required.
         /// </summary>
-        private static bool d()
+        private static bool IsThemingEnabled()
         {
             int appProperties = NativeMethods.GetThemeAppProperties();
             bool nonClientAllowed = (appProperties & 1) != 0;
@@ -151,7 +151,7 @@ namespace Janus.Windows.Schedule
         /// Returns false without drawing when the theme handle cannot be opened. The HDC must be
         /// released before the Graphics is used again.
         /// </summary>
-        public static bool a(Graphics graphics, Rectangle r, int part, int state)
+        public static bool DrawPart(Graphics graphics, Rectangle r, int part, int state)
         {
             IntPtr hTheme = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒼᒬᒻᒸᒵᒵᒫᒪᒻ"));
             if (hTheme == IntPtr.Zero)
@@ -258,7 +258,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return ThemeRenderer.a(graphics, r, 1, state);
+            return ThemeRenderer.DrawPart(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -279,7 +279,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 6;
             }
-            return ThemeRenderer.a(graphics, r, 1, state);
+            return ThemeRenderer.DrawPart(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -300,7 +300,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            return ThemeRenderer.a(graphics, r, 3, state) && ThemeRenderer.a(graphics, r, 9, state);
+            return ThemeRenderer.DrawPart(graphics, r, 3, state) && ThemeRenderer.DrawPart(graphics, r, 9, state);
         }
 
         public static bool c(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -318,7 +318,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return ThemeRenderer.a(graphics, r, 6, state);
+            return ThemeRenderer.DrawPart(graphics, r, 6, state);
         }
 
         public static bool d(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -336,7 +336,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return ThemeRenderer.a(graphics, r, 7, state);
+            return ThemeRenderer.DrawPart(graphics, r, 7, state);
         }
 
         /// <summary>
@@ -357,7 +357,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 10;
             }
-            return ThemeRenderer.a(graphics, r, 1, state);
+            return ThemeRenderer.DrawPart(graphics, r, 1, state);
         }
 
         /// <summary>
@@ -378,7 +378,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 14;
             }
-            return ThemeRenderer.a(graphics, r, 1, state);
+            return ThemeRenderer.DrawPart(graphics, r, 1, state);
         }
 
         public static bool c(Graphics graphics, Rectangle r, bool pushed, bool hot)
@@ -396,7 +396,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 1;
             }
-            return ThemeRenderer.a(graphics, r, 2, state) && ThemeRenderer.a(graphics, r, 8, state);
+            return ThemeRenderer.DrawPart(graphics, r, 2, state) && ThemeRenderer.DrawPart(graphics, r, 8, state);
         }
 
         public static bool g(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -414,7 +414,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return ThemeRenderer.a(graphics, r, 4, state);
+            return ThemeRenderer.DrawPart(graphics, r, 4, state);
         }
 
         public static bool h(Graphics graphics, Rectangle r, bool pushed, bool hot, bool focus)
@@ -432,7 +432,7 @@ namespace Janus.Windows.Schedule
             {
                 state = 2;
             }
-            return ThemeRenderer.a(graphics, r, 5, state);
+            return ThemeRenderer.DrawPart(graphics, r, 5, state);
         }
     }
 }

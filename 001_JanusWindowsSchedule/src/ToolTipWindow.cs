@@ -329,7 +329,7 @@ namespace Janus.Windows.Schedule
 		{
 			// This flag decides whether the window is layered (and so has a shadow and fade) for
 			// the whole lifetime of this handle.
-			m_bCapture = ThemeRenderer.b();
+			m_bCapture = ThemeRenderer.CanUseLayeredWindows();
 		
 			Size szText	= CalcTipRect();
 		
