@@ -984,7 +984,7 @@ namespace Janus.Windows.Schedule
                     this.office2003 = new Office2003Colors(null, null, this.HeadersFormatStyle.ForeColor);
                 if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003)
                 {
-                    penBackQuilt = new Pen(this.office2003.n);
+                    penBackQuilt = new Pen(this.office2003.borderColor);
                     rc = Utilities.DrawBorder(graphics,penBackQuilt,rc);
                     penBackQuilt.Dispose();
                     penBackQuilt = null;
@@ -1248,7 +1248,7 @@ namespace Janus.Windows.Schedule
 								if (this.setCheckOffice2003)
 								{
 									// The brush.
-									Brush brushBack = new SolidBrush(this.office2003.j);
+									Brush brushBack = new SolidBrush(this.office2003.monthHeaderColor);
 									
 									// The rectangle.
 									Rectangle rcRect = currentMonth.HeaderBounds;
@@ -1280,7 +1280,7 @@ namespace Janus.Windows.Schedule
 							}
 							else if (this.setCheckOffice2003)
 							{
-								this.office2003.a(graphics,currentMonth.HeaderBounds,null,currentMonth.Text,!currentMonth.FlatMode,false,null,true,null,null,false,Janus.Windows.Schedule.VisualStyle.Standard,BorderFlags.None);
+								this.office2003.DrawCell(graphics,currentMonth.HeaderBounds,null,currentMonth.Text,!currentMonth.FlatMode,false,null,true,null,null,false,Janus.Windows.Schedule.VisualStyle.Standard,BorderFlags.None);
 							}
 							else
 							{
@@ -1331,7 +1331,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.office2003 != null)
 			{
-				this.office2003.bbc();
+				this.office2003.ReleaseResources();
 				this.office2003 = null;
 			}
 			if (this.bBackground != null)
@@ -1604,7 +1604,7 @@ namespace Janus.Windows.Schedule
 					// were unselected.
 					if (isSelected && this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003 && this.office2003 != null)
 					{
-						brushBack = new SolidBrush(this.office2003.i);
+						brushBack = new SolidBrush(this.office2003.selectedDayColor);
 						brushText = GetDayColorBrush(day, daysStyle, selectedStyle, inactiveStyle, trailingStyle, false);
 					}
 					else
@@ -1681,7 +1681,7 @@ namespace Janus.Windows.Schedule
 				{
 					Pen pen2 = null;
 					if (this.visualStyle == Janus.Windows.Schedule.VisualStyle.Office2003 && this.office2003 != null)
-						pen2 = new Pen(this.office2003.m);
+						pen2 = new Pen(this.office2003.selectedBorderColor);
 					else
 						pen2 = new Pen(colorTodayRect);
 					graphics.DrawRectangle(pen2, rcToday.Left, rcToday.Top, rcToday.Width-1, rcToday.Height-1); 
@@ -1792,7 +1792,7 @@ namespace Janus.Windows.Schedule
 				if (bmpArrow != null)
 				{
                     bmpArrow.MakeTransparent(Color.Magenta);
-					this.office2003.a(graphics, bmpArrow, rect, color);
+					this.office2003.DrawImageInColor(graphics, bmpArrow, rect, color);
 					return;
 				}
 			}

@@ -9,23 +9,23 @@ namespace Janus.Windows.Schedule
 {
     internal class Office2003Colors
     {
-        internal Color ats;
-        internal Color att;
-        internal Color atu;
-        internal Color atv;
-        internal Color atw;
-        internal Color f;
-        internal Color g;
-        internal Color h;
-        internal Color i;
-        internal Color j;
+        internal Color watermarkColor;
+        internal Color faceColor;
+        internal Color shadowColor;
+        internal Color lightColor;
+        internal Color darkColor;
+        internal Color fillColor;
+        internal Color hotColor;
+        internal Color highlightColor;
+        internal Color selectedDayColor;
+        internal Color monthHeaderColor;
         private Color selectedStartColor = Color.FromArgb(239, 226, 188);
         private Color selectedEndColor = Color.FromArgb(248, 206, 106);
-        internal Color m = Color.FromArgb(187, 85, 3);
-        internal Color n;
+        internal Color selectedBorderColor = Color.FromArgb(187, 85, 3);
+        internal Color borderColor;
         internal Color o;
-        internal Color p;
-        internal Color q;
+        internal Color headerStartColor;
+        internal Color headerEndColor;
         internal Color r;
         private Pen highlightPen;
         private Pen shadowPen;
@@ -42,17 +42,17 @@ namespace Janus.Windows.Schedule
             this.leftImage = leftImage;
             IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
             int i = NativeMethods.GetThemeSysColor(intPtr, 15);
-            this.att = ColorTranslator.FromOle(i);
+            this.faceColor = ColorTranslator.FromOle(i);
             i = NativeMethods.GetThemeSysColor(intPtr, 18);
-            this.f = color;
+            this.fillColor = color;
             NativeMethods.GetThemeColor(intPtr, 1, 1, 0xeef, ref i);
-            // The OLE value from the theme query replaces i before this line, so g gets the theme
-            // colour and never the raw value read from index 18.
-            this.g = ColorTranslator.FromOle(i);
-            this.atv = SystemColors.ControlLightLight;
-            this.atw = SystemColors.ControlDark;
+            // The OLE value from the theme query replaces i before this line, so hotColor gets the
+            // theme colour and never the raw value read from index 18.
+            this.hotColor = ColorTranslator.FromOle(i);
+            this.lightColor = SystemColors.ControlLightLight;
+            this.darkColor = SystemColors.ControlDark;
             NativeMethods.GetThemeColor(intPtr, 1, 1, 0xeee, ref i);
-            this.atu = ColorTranslator.FromOle(i);
+            this.shadowColor = ColorTranslator.FromOle(i);
             int color2 = NativeMethods.GetThemeSysColor(intPtr, 13);
             Color color3 = ColorTranslator.FromOle(color2);
             // Each theme handle is released before the next one is opened, so only one handle is
@@ -60,51 +60,51 @@ namespace Janus.Windows.Schedule
             NativeMethods.CloseThemeData(ref intPtr);
             intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒮᓁᒹᒵᒸᒻᒮᒻᒫᒪᒻ"));
             NativeMethods.GetThemeColor(intPtr, 1, 1, 0xee2, ref i);
-            this.ats = ColorTranslator.FromOle(i);
+            this.watermarkColor = ColorTranslator.FromOle(i);
             NativeMethods.CloseThemeData(ref intPtr);
             intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒬᓘᓖᓋᓘᒫᓘᓡ"));
             NativeMethods.GetThemeColor(intPtr, 1, 1, 0xed9, ref i);
-            this.h = ColorTranslator.FromOle(i);
+            this.highlightColor = ColorTranslator.FromOle(i);
             NativeMethods.CloseThemeData(ref intPtr);
             // The base colour picks one of three fixed palettes by exact RGB match; any other
-            // colour leaves j, p, q, r, n and o as default (empty) colours, so the Office2003 path
-            // then paints with them.
+            // colour leaves monthHeaderColor, headerStartColor, headerEndColor, r, borderColor and
+            // o as default (empty) colours, so the Office2003 path then paints with them.
             if (color3.R == 0x31 && color3.G == 0x6a && color3.B == 0xc5)
             {
-                this.j = Color.FromArgb(0x9e, 190, 0xf5);
-                this.p = Color.FromArgb(0xea, 0xf2, 0xfd);
-                this.q = Color.FromArgb(160, 0xbf, 0xf5);
+                this.monthHeaderColor = Color.FromArgb(0x9e, 190, 0xf5);
+                this.headerStartColor = Color.FromArgb(0xea, 0xf2, 0xfd);
+                this.headerEndColor = Color.FromArgb(160, 0xbf, 0xf5);
                 this.r = Color.FromArgb(0x90, 0x99, 0xae);
-                this.n = Color.FromArgb(0x7b, 0xa4, 0xe0);
+                this.borderColor = Color.FromArgb(0x7b, 0xa4, 0xe0);
                 this.o = Color.FromArgb(0, 0x2d, 150);
             }
             else if (color3.R == 0x93 && color3.G == 160 && color3.B == 0x70)
             {
-                this.j = Color.FromArgb(0xd9, 0xd9, 0xa7);
-                this.p = Color.FromArgb(0xf2, 0xf1, 0xe4);
-                this.q = Color.FromArgb(0xda, 0xda, 170);
+                this.monthHeaderColor = Color.FromArgb(0xd9, 0xd9, 0xa7);
+                this.headerStartColor = Color.FromArgb(0xf2, 0xf1, 0xe4);
+                this.headerEndColor = Color.FromArgb(0xda, 0xda, 170);
                 this.r = Color.FromArgb(0x97, 160, 0x7b);
-                this.n = Color.FromArgb(0xbb, 0xc3, 0x95);
+                this.borderColor = Color.FromArgb(0xbb, 0xc3, 0x95);
                 this.o = Color.FromArgb(0x60, 0x80, 0x58);
             }
             else if (color3.R == 0xb2 && color3.G == 180 && color3.B == 0xbf)
             {
-                this.j = Color.FromArgb(0xd7, 0xd7, 0xe5);
-                this.p = Color.FromArgb(0xf0, 240, 0xf8);
-                this.q = Color.FromArgb(0xae, 0xac, 0xc3);
+                this.monthHeaderColor = Color.FromArgb(0xd7, 0xd7, 0xe5);
+                this.headerStartColor = Color.FromArgb(0xf0, 240, 0xf8);
+                this.headerEndColor = Color.FromArgb(0xae, 0xac, 0xc3);
                 this.r = Color.FromArgb(0x9b, 0x9a, 0xb3);
-                this.n = Color.FromArgb(0x7c, 0x7c, 0x94);
+                this.borderColor = Color.FromArgb(0x7c, 0x7c, 0x94);
                 this.o = Color.FromArgb(0x7c, 0x7c, 0x94);
             }
-            // i is set outside the palette checks, so it gets the same value whatever the theme.
-            this.i = Color.FromArgb(0xfb, 230, 0x94);
+            // selectedDayColor is set outside the palette checks, so it gets the same value whatever the theme.
+            this.selectedDayColor = Color.FromArgb(0xfb, 230, 0x94);
         }
 
         /// <summary>
-        /// Returns the palette border colour for the three recognised base colours, matching n in
-        /// the constructor for the first; any other colour falls back to SystemColors.ControlDark.
+        /// Returns the palette border colour for the three recognised base colours, matching borderColor
+        /// in the constructor for the first; any other colour falls back to SystemColors.ControlDark.
         /// </summary>
-        public static Color bbb()
+        public static Color GetPaletteBorderColor()
         {
             IntPtr intPtr = NativeMethods.OpenThemeData(IntPtr.Zero, global::b.a("ᒫᒾᒽᒽᒸᒷ"));
             int col = NativeMethods.GetThemeSysColor(intPtr, 13);
@@ -129,7 +129,7 @@ namespace Janus.Windows.Schedule
         /// Releases the cached pens and brush and nulls them, so a later call to the getters builds
         /// fresh ones and calling this twice does nothing more.
         /// </summary>
-        public void bbc()
+        public void ReleaseResources()
         {
             if (this.highlightPen != null)
             {
@@ -167,96 +167,96 @@ namespace Janus.Windows.Schedule
         /// A LinearGradientBrush throws on a zero-width or zero-height rectangle, so empty bounds
         /// get a solid brush instead. The caller owns and disposes the returned brush.
         /// </summary>
-        public Brush a(Rectangle bounds, float angle)
+        public Brush GetFaceBrush(Rectangle bounds, float angle)
         {
             if (bounds.Width > 0 && bounds.Height > 0)
             {
-                return new LinearGradientBrush(bounds, this.atv, this.att, angle);
+                return new LinearGradientBrush(bounds, this.lightColor, this.faceColor, angle);
             }
-            return new SolidBrush(this.att);
+            return new SolidBrush(this.faceColor);
         }
 
         /// <summary>
         /// Same as the angled overload but with the colours reversed, so a pressed cell shades the
         /// other way; empty bounds fall back to a solid brush.
         /// </summary>
-        public Brush a(Rectangle bounds)
+        public Brush GetPressedFaceBrush(Rectangle bounds)
         {
             Brush brush;
             if (bounds.Width > 0 && bounds.Height > 0)
             {
-                brush = new LinearGradientBrush(bounds, this.att, this.atv, 90f);
+                brush = new LinearGradientBrush(bounds, this.faceColor, this.lightColor, 90f);
             }
             else
             {
-                brush = new SolidBrush(this.att);
+                brush = new SolidBrush(this.faceColor);
             }
             return brush;
         }
 
         /// <summary>
-        /// The start colour is the midpoint between att and atw, for example a 0.5 blend of two
+        /// The start colour is the midpoint between faceColor and darkColor, for example a 0.5 blend of two
         /// channels at 200 and 100 gives 150.
         /// </summary>
-        public Brush b(Rectangle bounds)
+        public Brush GetShadedFaceBrush(Rectangle bounds)
         {
             Brush brush;
             if (bounds.Width > 0 && bounds.Height > 0)
             {
-                brush = new LinearGradientBrush(bounds, Utilities.BlendColors(this.att, this.atw, 0.5f), this.atw, 90f);
+                brush = new LinearGradientBrush(bounds, Utilities.BlendColors(this.faceColor, this.darkColor, 0.5f), this.darkColor, 90f);
             }
             else
             {
-                brush = new SolidBrush(this.att);
+                brush = new SolidBrush(this.faceColor);
             }
             return brush;
         }
 
         /// <summary>
-        /// The pens and brush below are created once and cached. Callers must not dispose them; bbc
-        /// releases them.
+        /// The pens and brush below are created once and cached. Callers must not dispose them;
+        /// ReleaseResources releases them.
         /// </summary>
-        public Pen a()
+        public Pen HighlightPen()
         {
             if (this.highlightPen == null)
             {
-                this.highlightPen = new Pen(this.h);
+                this.highlightPen = new Pen(this.highlightColor);
             }
             return this.highlightPen;
         }
 
-        public Pen b()
+        public Pen ShadowPen()
         {
             if (this.shadowPen == null)
             {
-                this.shadowPen = new Pen(Utilities.BlendColors(this.att, this.atu, 0.75f));
+                this.shadowPen = new Pen(Utilities.BlendColors(this.faceColor, this.shadowColor, 0.75f));
             }
             return this.shadowPen;
         }
 
-        public Pen c()
+        public Pen LightPen()
         {
             if (this.lightPen == null)
             {
-                this.lightPen = new Pen(this.atv);
+                this.lightPen = new Pen(this.lightColor);
             }
             return this.lightPen;
         }
 
-        public Pen d()
+        public Pen InnerShadowPen()
         {
             if (this.innerShadowPen == null)
             {
-                this.innerShadowPen = new Pen(Utilities.BlendColors(this.atw, this.att, 0.35f));
+                this.innerShadowPen = new Pen(Utilities.BlendColors(this.darkColor, this.faceColor, 0.35f));
             }
             return this.innerShadowPen;
         }
 
-        public Pen e()
+        public Pen InnerDarkPen()
         {
             if (this.innerDarkPen == null)
             {
-                this.innerDarkPen = new Pen(Utilities.BlendColors(this.atw, this.att, 0.1f));
+                this.innerDarkPen = new Pen(Utilities.BlendColors(this.darkColor, this.faceColor, 0.1f));
             }
             return this.innerDarkPen;
         }
@@ -265,7 +265,7 @@ namespace Janus.Windows.Schedule
         {
             if (this.fillBrush == null)
             {
-                this.fillBrush = new SolidBrush(this.f);
+                this.fillBrush = new SolidBrush(this.fillColor);
             }
             return this.fillBrush;
         }
@@ -274,7 +274,7 @@ namespace Janus.Windows.Schedule
         /// Repaints pure black pixels of the image in newColor and centres the image in bounds
         /// without scaling. For example, a 16-pixel image in a 20-pixel cell starts 2 pixels in.
         /// </summary>
-        public void a(Graphics graphics, Image image, Rectangle bounds, Color newColor)
+        public void DrawImageInColor(Graphics graphics, Image image, Rectangle bounds, Color newColor)
         {
             ImageAttributes imageAttributes = new ImageAttributes();
             ColorMap colorMap = new ColorMap();
@@ -300,10 +300,10 @@ namespace Janus.Windows.Schedule
                 // The gradient rectangle is one pixel taller than the filled area so the last row
                 // does not pick up the wrap-around start colour.
                 bounds.Height++;
-                brush = new LinearGradientBrush(bounds, this.p, this.q, 90f);
+                brush = new LinearGradientBrush(bounds, this.headerStartColor, this.headerEndColor, 90f);
                 bounds.Height--;
                 graphics.FillRectangle(brush, bounds);
-                Pen pen = new Pen(this.n);
+                Pen pen = new Pen(this.borderColor);
                 if ((borderFlags & BorderFlags.Left) != 0)
                 {
                     // The left highlight stops 4 pixels short at each end, leaving a gap between
@@ -331,31 +331,31 @@ namespace Janus.Windows.Schedule
             {
                 if (pressed)
                 {
-                    brush = this.a(bounds);
+                    brush = this.GetPressedFaceBrush(bounds);
                 }
                 else
                 {
-                    brush = this.a(bounds, 90f);
+                    brush = this.GetFaceBrush(bounds, 90f);
                 }
                 graphics.FillRectangle(brush, bounds);
                 brush.Dispose();
                 brush = null;
                 if (pressed)
                 {
-                    graphics.DrawLine(this.b(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
-                    graphics.DrawLine(this.b(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
                     bounds.Inflate(-2, -2);
                 }
                 else if (hot)
                 {
                     // The hot frame gradient starts one pixel above the cell so the top line
                     // already shows the blended colour.
-                    brush = new LinearGradientBrush(new Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1), Utilities.BlendColors(this.atv, this.g, 0.5f), Utilities.BlendColors(Color.Red, this.g, 0.35f), 90f);
+                    brush = new LinearGradientBrush(new Rectangle(bounds.X, bounds.Y - 1, bounds.Width, bounds.Height + 1), Utilities.BlendColors(this.lightColor, this.hotColor, 0.5f), Utilities.BlendColors(Color.Red, this.hotColor, 0.35f), 90f);
                     Pen pen2 = new Pen(brush);
                     graphics.DrawLine(pen2, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
                     graphics.DrawLine(pen2, bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
-                    graphics.DrawLine(this.b(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
-                    graphics.DrawLine(this.b(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
                     bounds.Inflate(-1, -1);
                     graphics.DrawLine(pen2, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
                     graphics.DrawLine(pen2, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
@@ -374,17 +374,17 @@ namespace Janus.Windows.Schedule
                 }
                 else
                 {
-                    graphics.DrawLine(this.c(), bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
-                    graphics.DrawLine(this.c(), bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
-                    graphics.DrawLine(this.b(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
-                    graphics.DrawLine(this.b(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.LightPen(), bounds.Left, bounds.Bottom - 1, bounds.Left, bounds.Top);
+                    graphics.DrawLine(this.LightPen(), bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.ShadowPen(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
                     bounds.Inflate(-1, -1);
-                    graphics.DrawLine(this.d(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
-                    graphics.DrawLine(this.d(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.InnerShadowPen(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.InnerShadowPen(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
                     bounds.Width--;
                     bounds.Height--;
-                    graphics.DrawLine(this.e(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
-                    graphics.DrawLine(this.e(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.InnerDarkPen(), bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1);
+                    graphics.DrawLine(this.InnerDarkPen(), bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1);
                     bounds.Width--;
                     bounds.Height--;
                 }
@@ -392,16 +392,16 @@ namespace Janus.Windows.Schedule
             return bounds;
         }
 
-        public void a(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, Brush brush, Image image, bool selected, VisualStyle visualStyle, BorderFlags borderFlags)
+        public void DrawCell(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, Brush brush, Image image, bool selected, VisualStyle visualStyle, BorderFlags borderFlags)
         {
-            this.a(graphics, cellBounds, font, text, hot, pressed, stringFormat, true, brush, image, selected, visualStyle, borderFlags);
+            this.DrawCell(graphics, cellBounds, font, text, hot, pressed, stringFormat, true, brush, image, selected, visualStyle, borderFlags);
         }
 
         /// <summary>
         /// Returns the X where text starts; an image pushes the text 5 pixels past its right edge
         /// and shrinks the text width by the same amount.
         /// </summary>
-        public int a(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, Brush brush, Image image, Rectangle imageBounds, Rectangle textBounds, VisualStyle visualStyle, BorderFlags borderFlags)
+        public int DrawCell(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, Brush brush, Image image, Rectangle imageBounds, Rectangle textBounds, VisualStyle visualStyle, BorderFlags borderFlags)
         {
             cellBounds = this.DrawCellBackground(graphics, cellBounds, hot, pressed, visualStyle, borderFlags);
             if (image != null)
@@ -418,7 +418,7 @@ namespace Janus.Windows.Schedule
             return textBounds.X;
         }
 
-        public void a(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, bool drawText, Brush brush, Image image, bool selected, VisualStyle visualStyle, BorderFlags borderFlags)
+        public void DrawCell(Graphics graphics, Rectangle cellBounds, Font font, string text, bool hot, bool pressed, StringFormat stringFormat, bool drawText, Brush brush, Image image, bool selected, VisualStyle visualStyle, BorderFlags borderFlags)
         {
             cellBounds = this.DrawCellBackground(graphics, cellBounds, hot, pressed, visualStyle, borderFlags);
             if (selected)
@@ -433,7 +433,7 @@ namespace Janus.Windows.Schedule
                 graphics.FillRectangle(brush2, rectangle);
                 brush2.Dispose();
                 brush2 = null;
-                Pen pen = new Pen(this.m);
+                Pen pen = new Pen(this.selectedBorderColor);
                 graphics.DrawLine(pen, rectangle.Left, rectangle.Bottom - 1, rectangle.Right - 1, rectangle.Bottom - 1);
                 pen.Dispose();
                 pen = null;

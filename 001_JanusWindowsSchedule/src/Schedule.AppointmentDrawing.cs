@@ -1066,7 +1066,7 @@ namespace Janus.Windows.Schedule
 
 			if (ags != null)
 			{
-				ags.bbc();
+				ags.ReleaseResources();
 				ags = null;
 			}
 
@@ -1174,10 +1174,10 @@ namespace Janus.Windows.Schedule
 				return;
 
 			if (vs == VisualStyle.Office2003)
-				br = new LinearGradientBrush(rc, ags.p, ags.q, 0f);
+				br = new LinearGradientBrush(rc, ags.partSeparatorStartColor, ags.partSeparatorEndColor, 0f);
 			
 			else
-				br = ags.a(rc, 0);
+				br = ags.GetPartSeparatorBrush(rc, 0);
 
 			if (br != null)
 			{
@@ -1212,10 +1212,10 @@ namespace Janus.Windows.Schedule
 			Brush br = null;
 
 			if (vs == VisualStyle.Office2003)
-				br = new SolidBrush(ags.r);
+				br = new SolidBrush(ags.daySeparatorColor);
 
 			else
-				br = ags.b(rc);
+				br = ags.GetDaySeparatorBrush(rc);
 
 			if (br != null)
 			{

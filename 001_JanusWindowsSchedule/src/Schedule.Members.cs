@@ -732,7 +732,7 @@ namespace Janus.Windows.Schedule
 		/// <summary>The base colour of a visual style.</summary>
 		internal Color GetVisualColor(VisualStyle style)
 		{
-			return style == VisualStyle.Office2003 ? Office2003Colors.bbb() : SystemColors.Control;
+			return style == VisualStyle.Office2003 ? Office2003Colors.GetPaletteBorderColor() : SystemColors.Control;
 		}
 
 		/// <summary>The owners whose columns the day view shows.</summary>

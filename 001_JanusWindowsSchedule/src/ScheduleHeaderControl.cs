@@ -214,7 +214,7 @@ namespace Janus.Windows.Schedule
 
             Pen pen = null;
             if (allDayHighlight == VisualStyle.Office2003 && this.schedule.HasVisualThemes(ThemedArea.Headers))
-                pen = new Pen(Office2003Colors.bbb());
+                pen = new Pen(Office2003Colors.GetPaletteBorderColor());
             else
                 pen = new Pen(ControlPaint.DarkDark(this.schedule.GetVisualColor(allDayHighlight)));
 

@@ -83,17 +83,17 @@ namespace Janus.Windows.Schedule
 	/// Colours and brushes of the themed separators (time navigator and day separators).
 	internal class VisualStyleThemeHelper
 	{
-		internal Color p = Color.FromArgb(227, 239, 255);
-		internal Color q = Color.FromArgb(123, 164, 224);
-		internal Color r = Color.FromArgb(101, 147, 207);
+		internal Color partSeparatorStartColor = Color.FromArgb(227, 239, 255);
+		internal Color partSeparatorEndColor = Color.FromArgb(123, 164, 224);
+		internal Color daySeparatorColor = Color.FromArgb(101, 147, 207);
 		internal VisualStyleThemeHelper(Bitmap normal, Bitmap highlighted, bool forceTheme) { }
-		internal Brush a(Rectangle rc, int angle)
+		internal Brush GetPartSeparatorBrush(Rectangle rc, int angle)
 		{
 			if (rc.Width <= 0 || rc.Height <= 0) return null;
 			return new LinearGradientBrush(rc, SystemColors.ControlLightLight, SystemColors.Control, angle);
 		}
-		internal Brush b(Rectangle rc) { return new SolidBrush(SystemColors.ControlDark); }
-		internal void bbc() { }
+		internal Brush GetDaySeparatorBrush(Rectangle rc) { return new SolidBrush(SystemColors.ControlDark); }
+		internal void ReleaseResources() { }
 	}
 
 	/// Value of a scroll bar as the Schedule sees it.

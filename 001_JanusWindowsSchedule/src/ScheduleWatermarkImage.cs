@@ -422,8 +422,8 @@ namespace Janus.Windows.Schedule
 								calendar != null && calendar.UseThemes) 
 							{
 								Office2003Colors  color = new Office2003Colors(null, null, SystemColors.ControlText);
-								colorToUse = color.ats;
-								color.bbc();
+								colorToUse = color.watermarkColor;
+								color.ReleaseResources();
 								color = null;
 							}
 							else

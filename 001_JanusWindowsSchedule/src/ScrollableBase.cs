@@ -344,14 +344,14 @@ namespace Janus.Windows.Schedule
 			{
 				if ((this._visualStyleAreas.ControlBorderStyle == VisualStyle.Office2003) || this._visualStyleAreas.ControlBorderStyle == 0 && this.VisualStyle == VisualStyle.Office2003)
 				{
-					Pen shadow3DLight = new Pen(data.n);					
+					Pen shadow3DLight = new Pen(data.borderColor);					
 					r = Utilities.DrawBorder(g, shadow3DLight, r);
 					shadow3DLight.Dispose();
 					shadow3DLight = null;
 				}
 				else
 				{						
-					r = Utilities.DrawBorder(g, data.e(), r);
+					r = Utilities.DrawBorder(g, data.InnerDarkPen(), r);
 					Utilities.DrawBorder(g, SystemPens.ControlLightLight, r);
 				}
 			}
