@@ -1031,7 +1031,7 @@ namespace Janus.Windows.Schedule
         {
             if (!(condition is ScheduleFilterCondition))
                 throw new ArgumentException();
-            AddCondition(StyleEnumMapper.a(logicalOperator), (ScheduleFilterCondition)condition);
+            AddCondition(StyleEnumMapper.FromJanus(logicalOperator), (ScheduleFilterCondition)condition);
         }
 
         IJanusFilterCondition IJanusFilterCondition.Clone()
@@ -1043,11 +1043,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return StyleEnumMapper.a(this.conditionOperator);
+                return StyleEnumMapper.ToJanus(this.conditionOperator);
             }
             set
             {
-                ConditionOperator = StyleEnumMapper.a(value);
+                ConditionOperator = StyleEnumMapper.FromJanus(value);
             }
         }
 
@@ -1107,11 +1107,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return StyleEnumMapper.a(this.logicalOperator);
+                return StyleEnumMapper.ToJanus(this.logicalOperator);
             }
             set
             {
-                LogicalOperator = StyleEnumMapper.a(value);
+                LogicalOperator = StyleEnumMapper.FromJanus(value);
             }
         }
 

@@ -558,11 +558,11 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return StyleEnumMapper.a(m_conditionOperator);
+                return StyleEnumMapper.ToJanus(m_conditionOperator);
             }
             set
             {
-                this.ConditionOperator = StyleEnumMapper.a(value);
+                this.ConditionOperator = StyleEnumMapper.FromJanus(value);
             }
         }
 

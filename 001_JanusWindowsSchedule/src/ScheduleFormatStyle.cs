@@ -1760,11 +1760,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.backColorAlphaMode);
+				return StyleEnumMapper.ToJanus(this.backColorAlphaMode);
 			}
 			set
 			{
-				this.BackColorAlphaMode = StyleEnumMapper.a(value);
+				this.BackColorAlphaMode = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1772,13 +1772,13 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.BackgroundGradientMode);
+				return StyleEnumMapper.ToJanus(this.BackgroundGradientMode);
 			}
 			set
 			{
 				// This sets the field directly, so unlike the public setter it raises no change
 				// notification.
-				this.backgroundGradientMode = StyleEnumMapper.a(value);
+				this.backgroundGradientMode = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1786,11 +1786,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.fontBold);
+				return StyleEnumMapper.ToJanus(this.fontBold);
 			}
 			set
 			{
-				this.FontBold = StyleEnumMapper.a(value);
+				this.FontBold = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1798,11 +1798,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.fontItalic);
+				return StyleEnumMapper.ToJanus(this.fontItalic);
 			}
 			set
 			{
-				this.FontItalic = StyleEnumMapper.a(value);
+				this.FontItalic = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1810,11 +1810,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.fontUnderline);
+				return StyleEnumMapper.ToJanus(this.fontUnderline);
 			}
 			set
 			{
-				this.FontUnderline = StyleEnumMapper.a(value);
+				this.FontUnderline = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1822,11 +1822,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.fontStrikeout);
+				return StyleEnumMapper.ToJanus(this.fontStrikeout);
 			}
 			set
 			{
-				this.FontStrikeout = StyleEnumMapper.a(value);
+				this.FontStrikeout = StyleEnumMapper.FromJanus(value);
 			}
 		}
 
@@ -1846,11 +1846,11 @@ namespace Janus.Windows.Schedule
 		{
 			get
 			{
-				return StyleEnumMapper.a(this.foreColorAlphaMode);
+				return StyleEnumMapper.ToJanus(this.foreColorAlphaMode);
 			}
 			set
 			{
-				this.ForeColorAlphaMode = StyleEnumMapper.a(value);
+				this.ForeColorAlphaMode = StyleEnumMapper.FromJanus(value);
 			}
 		}
 

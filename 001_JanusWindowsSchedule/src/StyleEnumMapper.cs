@@ -24,15 +24,15 @@ namespace Janus.Windows.Schedule
 			return empty;
 		}
 
-		internal static JanusAlphaMode a(AlphaMode value) { return Map(value, JanusAlphaMode.Empty); }
-		internal static AlphaMode a(JanusAlphaMode value) { return Map(value, AlphaMode.Empty); }
-		internal static JanusGradientMode a(BackgroundGradientMode value) { return Map(value, JanusGradientMode.Empty); }
-		internal static BackgroundGradientMode a(JanusGradientMode value) { return Map(value, BackgroundGradientMode.Empty); }
-		internal static JanusTriState a(TriState value) { return Map(value, JanusTriState.Empty); }
-		internal static TriState a(JanusTriState value) { return Map(value, TriState.Empty); }
-		internal static JanusConditionOperator a(ConditionOperator value) { return Map(value, JanusConditionOperator.Equal); }
-		internal static ConditionOperator a(JanusConditionOperator value) { return Map(value, ConditionOperator.Equal); }
-		internal static JanusLogicalOperator a(LogicalOperator value) { return Map(value, JanusLogicalOperator.None); }
-		internal static LogicalOperator a(JanusLogicalOperator value) { return Map(value, LogicalOperator.None); }
+		internal static JanusAlphaMode ToJanus(AlphaMode value) { return Map(value, JanusAlphaMode.Empty); }
+		internal static AlphaMode FromJanus(JanusAlphaMode value) { return Map(value, AlphaMode.Empty); }
+		internal static JanusGradientMode ToJanus(BackgroundGradientMode value) { return Map(value, JanusGradientMode.Empty); }
+		internal static BackgroundGradientMode FromJanus(JanusGradientMode value) { return Map(value, BackgroundGradientMode.Empty); }
+		internal static JanusTriState ToJanus(TriState value) { return Map(value, JanusTriState.Empty); }
+		internal static TriState FromJanus(JanusTriState value) { return Map(value, TriState.Empty); }
+		internal static JanusConditionOperator ToJanus(ConditionOperator value) { return Map(value, JanusConditionOperator.Equal); }
+		internal static ConditionOperator FromJanus(JanusConditionOperator value) { return Map(value, ConditionOperator.Equal); }
+		internal static JanusLogicalOperator ToJanus(LogicalOperator value) { return Map(value, JanusLogicalOperator.None); }
+		internal static LogicalOperator FromJanus(JanusLogicalOperator value) { return Map(value, LogicalOperator.None); }
 	}
 }
