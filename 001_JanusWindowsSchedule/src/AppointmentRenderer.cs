@@ -1584,7 +1584,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (this.balloon != null)
 			{
-				this.balloon.q();//Dispose;
+				this.balloon.ReleaseTip();//Dispose;
 				this.balloon = null;
 			}
 		}
@@ -1668,14 +1668,14 @@ namespace Janus.Windows.Schedule
 					// The balloon is widened to the appointment width only when that width is over
 					// 120 px.
 					if (Bounds.Width > 120)
-						balloon.a(new Size(Bounds.Width, 0));
+						balloon.SetTipSize(new Size(Bounds.Width, 0));
 
-					balloon.a((Font)null); // default title font
+					balloon.SetTitleFont((Font)null); // default title font
 
 					//Set no title.
-					balloon.b(0);
+					balloon.SetTitleLines(0);
 					
-					balloon.a(body, startPoint, schedule);
+					balloon.ShowTip(body, startPoint, schedule);
 
 					return;
 				}

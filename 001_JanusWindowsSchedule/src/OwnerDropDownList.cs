@@ -301,12 +301,12 @@ namespace Janus.Windows.Schedule
     }
 
     // The list loses mouse capture before it is closed from outside (Schedule's timer).
-    internal void b() { this.Capture = false; }
+    internal void ReleaseCapture() { this.Capture = false; }
 
     internal void CloseList() { this.UnDrop(true); }
 
     // A key pressed while the list is open: Escape closes it; other keys are left to the Schedule.
-    internal bool a(Keys key)
+    internal bool ProcessListKey(Keys key)
     {
       if (key == Keys.Escape)
       {

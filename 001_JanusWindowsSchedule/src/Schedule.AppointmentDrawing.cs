@@ -1076,7 +1076,7 @@ namespace Janus.Windows.Schedule
 				this.afk = null;
 			}
 
-			hb.l();
+			hb.ReleaseResources();
 		}
 
 		/// <summary>

@@ -35,7 +35,7 @@ namespace Janus.Windows.Schedule
                     {
                         // The edit is cancelled before acw is touched, so this return leaves acw
                         // as it was.
-                        appointment.e();
+                        appointment.CancelRowEdit();
                         return;
                     }
 
@@ -248,7 +248,7 @@ namespace Janus.Windows.Schedule
                 }
 
                 // All values are applied in one call after every field has been read.
-                updateAppointment.a(startTime, endTime, subject, objOwner, description);
+                updateAppointment.SetRowValues(startTime, endTime, subject, objOwner, description);
 
                 if (FilterConditionApplied != null)
                 {

@@ -485,7 +485,7 @@ namespace Janus.Windows.Schedule
 						// A change is recorded only when akd differs from the new start.
 						if (sa.startTime != date)
 						{
-							sa.c(true);
+							sa.SetDragChanged(true);
 							this.AppointmentCollectionAction(sa.appointmentCollection, sa, EditType.Change);
 						}
 					}
@@ -493,7 +493,7 @@ namespace Janus.Windows.Schedule
 				else
 				{
 					// A cancelled drop still flags the appointment and records a change edit.
-					sa.c(true);
+					sa.SetDragChanged(true);
 					this.AppointmentCollectionAction(sa.appointmentCollection, sa, EditType.Change);
 				}
 				this.appointmentsLayoutDirty = true;
@@ -554,7 +554,7 @@ namespace Janus.Windows.Schedule
 					{
 						foreach (ScheduleAppointment sa in this.selectedAppointments)
 						{
-							sa.c(false);
+							sa.SetDragChanged(false);
 						}
 					}
 					// The drag anchor returns to abf.
@@ -1057,7 +1057,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (!this.ownerDropDown.Bounds.Contains(Cursor.Position))
 				{
-					this.ownerDropDown.b();
+					this.ownerDropDown.ReleaseCapture();
 					this.ownerDropDown.UnDrop(true);
 				}
 			}

@@ -20,7 +20,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (dialogKeysMode)
 			{
-				if (ownerDropDown.a(keyData))
+				if (ownerDropDown.ProcessListKey(keyData))
 				{
 					return true;
 				}
@@ -1240,7 +1240,7 @@ namespace Janus.Windows.Schedule
 			{
 				return;
 			}
-			base.a(delta);
+			base.ScrollByWheel(delta);
 			if (!scrolling)
 			{
 				if (view == ScheduleView.DayView)
@@ -1261,7 +1261,7 @@ namespace Janus.Windows.Schedule
 			}
 			else if (ownerDropDown != null)
 			{
-				((ScrollableBase)ownerDropDown).a(delta);
+				((ScrollableBase)ownerDropDown).ScrollByWheel(delta);
 			}
 		}
 
@@ -1293,13 +1293,13 @@ namespace Janus.Windows.Schedule
 				bounds.Height = Height - ownerHeaderBounds.Height;
 				bounds.Height -= bounds.Height % rowHeight;
 				bounds.Height += listBorder * 2;
-				((ScrollableBase)ownerDropDown).a(true);
+				((ScrollableBase)ownerDropDown).SetAllowVerticalScrollbar(true);
 				int visibleRows = bounds.Height / rowHeight;
 				ownerDropDown.SetVScrollValues(0, visibleOwners.Count - 1, visibleRows, 0);
 			}
 			else
 			{
-				((ScrollableBase)ownerDropDown).a(false);
+				((ScrollableBase)ownerDropDown).SetAllowVerticalScrollbar(false);
 			}
 			ownerDropDown.Drop(bounds, this, visibleOwners, rowHeight);
 			Utilities.SetCapture(ownerDropDown, activate);

@@ -40,14 +40,14 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// Values read from a bound row are applied in one call.
-		internal void a(DateTime start, DateTime end, string text, object owner, string description)
+		internal void SetRowValues(DateTime start, DateTime end, string text, object owner, string description)
 		{
 			this.InitializerValues(start, end, text, owner, description);
 		}
 
 		// Drag/drop and data-binding bookkeeping of the Schedule.
 		internal bool dragChanged;
-		internal void c(bool changed) { this.dragChanged = changed; }
+		internal void SetDragChanged(bool changed) { this.dragChanged = changed; }
 		internal bool Editing;
 		internal bool bound;
 		internal void SetBound(bool value) { this.bound = value; }
@@ -59,7 +59,7 @@ namespace Janus.Windows.Schedule
 		/// The dragged appointment's saved values are replaced by the current ones.
 		internal void UpdateOldRecords() { this.modified = true; }
 		/// A bound edit of an occurrence is dropped (occurrences are not stored in the data source).
-		internal void e() { if (this.DataRow is System.ComponentModel.IEditableObject) ((System.ComponentModel.IEditableObject)this.DataRow).CancelEdit(); }
+		internal void CancelRowEdit() { if (this.DataRow is System.ComponentModel.IEditableObject) ((System.ComponentModel.IEditableObject)this.DataRow).CancelEdit(); }
 		/// Recurrence state changes need no notification beyond the layout the Schedule redoes.
 		internal void RaiseStateChanged(bool before, bool after) { }
 	}

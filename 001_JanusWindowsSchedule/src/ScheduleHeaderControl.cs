@@ -298,7 +298,7 @@ namespace Janus.Windows.Schedule
                 this.brush.Dispose();
                 this.brush = null;
             }
-            this.scrollBarStyle1.l();
+            this.scrollBarStyle1.ReleaseResources();
         }
         #endregion
 
@@ -847,9 +847,9 @@ namespace Janus.Windows.Schedule
                         drawBounds.Width -= 1;
                     }
                 }
-                this.scrollBarStyle1.a(formGraphics, drawBounds, false, false, this.schedule.HeaderAppearance, 
+                this.scrollBarStyle1.DrawHeaderButton(formGraphics, drawBounds, false, false, this.schedule.HeaderAppearance, 
                     baseColor, brush);
-                this.scrollBarStyle1.a(formGraphics, drawBounds, foreColor, direction, false, false, true, 
+                this.scrollBarStyle1.DrawHeaderArrow(formGraphics, drawBounds, foreColor, direction, false, false, true, 
                     this.schedule.HeaderAppearance);
                 headerStyle.DisposeResources();
             }

@@ -10,13 +10,13 @@ namespace Janus.Windows.Schedule
 	public partial class ScrollBarStyle
 	{
 		/// Header button background (header strip).
-		internal void a(Graphics g, Rectangle bounds, bool pressed, bool hot, Appearance appearance, Color baseColor, Brush brush)
+		internal void DrawHeaderButton(Graphics g, Rectangle bounds, bool pressed, bool hot, Appearance appearance, Color baseColor, Brush brush)
 		{
 			this.DrawButton(g, bounds, pressed, hot, appearance, baseColor, brush);
 		}
 
 		/// Navigation arrow of the header strip; direction &lt; 0 points left/up, &gt; 0 right/down.
-		internal void a(Graphics g, Rectangle bounds, Color foreColor, int direction, bool pressed, bool hot, bool enabled, Appearance appearance)
+		internal void DrawHeaderArrow(Graphics g, Rectangle bounds, Color foreColor, int direction, bool pressed, bool hot, bool enabled, Appearance appearance)
 		{
 			if (bounds.Width <= 2 || bounds.Height <= 2) return;
 			int cx = bounds.Left + bounds.Width / 2, cy = bounds.Top + bounds.Height / 2;
@@ -29,7 +29,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// Releases cached drawing resources (nothing is cached).
-		internal void l() { }
+		internal void ReleaseResources() { }
 
 		internal void DrawButton(Graphics g, Rectangle bounds, bool pressed, bool hot, Appearance appearance, Color baseColor, Brush brush)
 		{

@@ -12,7 +12,7 @@ namespace Janus.Windows.Schedule
 		private bool layoutValid;
 
 		/// Scrolls the vertical bar by the wheel notches (one small change per notch, up for a positive delta).
-		internal void a(int delta)
+		internal void ScrollByWheel(int delta)
 		{
 			ScheduleScrollBar bar = this.verticalScroll;
 			if (bar == null || !bar.Visible || delta == 0) return;
@@ -30,7 +30,7 @@ namespace Janus.Windows.Schedule
 		internal void DrawCaption(Graphics g, UIEffects effects) { }
 
 		/// Allows (true) or hides (false) the vertical scroll bar.
-		internal void a(bool allowVertical) { this.AllowVerticalScrollbar = allowVertical; }
+		internal void SetAllowVerticalScrollbar(bool allowVertical) { this.AllowVerticalScrollbar = allowVertical; }
 
 		internal ScheduleScrollInfo GetScrollInfo() { return new ScheduleScrollInfo(this.verticalScroll); }
 

@@ -40,11 +40,11 @@ namespace Janus.Windows.Schedule
 		private	Bitmap m_bmpBall;
 		
 		// Calls from AppointmentRenderer's balloon: width, title font, title lines, show, release.
-		internal void a(Size size) { if (size.Width > 0) this.tipSize = size; }
-		internal void a(Font titleFont) { if (titleFont != null) this._mFont = titleFont; }
-		internal void b(int titleLines) { }
-		internal void a(string text, Point screenLocation, Control mouseFilter) { this.Show(text, screenLocation, mouseFilter); }
-		internal void q() { this.Release(); }
+		internal void SetTipSize(Size size) { if (size.Width > 0) this.tipSize = size; }
+		internal void SetTitleFont(Font titleFont) { if (titleFont != null) this._mFont = titleFont; }
+		internal void SetTitleLines(int titleLines) { }
+		internal void ShowTip(string text, Point screenLocation, Control mouseFilter) { this.Show(text, screenLocation, mouseFilter); }
+		internal void ReleaseTip() { this.Release(); }
 
 		internal ToolTipWindow() : base()
 		{
