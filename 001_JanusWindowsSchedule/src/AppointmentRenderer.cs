@@ -1419,7 +1419,7 @@ namespace Janus.Windows.Schedule
 			// Stops the pending edit timer so that the double click opens the editor without a
 			// tooltip edit as well. editRequested then stops OnMouseUp from restarting the timer.
 			this.toolTipTimer.Stop();
-			this.schedule.x(this.appointment);
+			this.schedule.EditAppointmentInPlace(this.appointment);
 			this.editRequested = true;
 
 		}
@@ -1739,7 +1739,7 @@ namespace Janus.Windows.Schedule
 					ClearLastClicked();
 					this.schedule.draggedAppointment = this.appointment;
 					this.schedule.dragStarted = true;
-					this.schedule.a(this.appointment, this.date.Add(this.dayStart), this.mouseDownPosition);
+					this.schedule.BeginDragAppointment(this.appointment, this.date.Add(this.dayStart), this.mouseDownPosition);
 					this.schedule.dragStarted = false;
 					this.mouseDownPosition = Point.Empty;
 				}

@@ -372,7 +372,7 @@ namespace Janus.Windows.Schedule
             {                
                 // Only days in WorkWeek are kept, so zf can have gaps and can hold fewer than
                 // seven days. The Contains check prevents duplicates.
-                if ((a(d.DayOfWeek) & WorkWeek) == 0
+                if ((ToWorkWeekFlag(d.DayOfWeek) & WorkWeek) == 0
                     || dates.Contains(d.Date))
                     continue;
                 dates.Add(d);
@@ -388,7 +388,7 @@ namespace Janus.Windows.Schedule
         {
         	if(view == ScheduleView.DayView)
 	            foreach(DateTime d in dates)            
-	                if ((a(d.DayOfWeek) & WorkWeek) == 0)                    
+	                if ((ToWorkWeekFlag(d.DayOfWeek) & WorkWeek) == 0)                    
 	                    return false;            
             return false;
         }
@@ -963,12 +963,12 @@ namespace Janus.Windows.Schedule
                 // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
                 int vcount = (ClientRectangle.Height - headerHeight)/rowHeight;
-                if(aci != null)
+                if(timeRowScroll != null)
                 {
-                    int last = aci.Value + vcount;
+                    int last = timeRowScroll.Value + vcount;
                     // The control scrolls only when that row lies outside the visible rows
                     // aci.Value to aci.Value + vcount - 1. Without aci, the row is stored in aco.
-                    if(hour < aci.Value || hour >= last)
+                    if(hour < timeRowScroll.Value || hour >= last)
                         verticalScroll.Value = hour; 
                 }
                 else
@@ -1025,10 +1025,10 @@ namespace Janus.Windows.Schedule
             {
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
                 int vcount = (ClientRectangle.Height - headerHeight)/rowHeight;                               
-                if(aci != null)
+                if(timeRowScroll != null)
                 {
-                    int last = aci.Value + vcount;
-                    if(hour < aci.Value || hour > last)
+                    int last = timeRowScroll.Value + vcount;
+                    if(hour < timeRowScroll.Value || hour > last)
                     {
                         verticalScroll.Value = hour;                        
                         return;
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.Schedule
                     {
                         // A drop outside the dragged appointment's owner writes every selected
                         // appointment back to its data.
-                        if(!abh.Contains(draggedAppointment.customObject))
+                        if(!dropTarget.Contains(draggedAppointment.customObject))
                         {
                             foreach(ScheduleAppointment app in ss)
                             {
@@ -1179,9 +1179,9 @@ namespace Janus.Windows.Schedule
                         app.startTime = start;                            
                         app.endTime = end;
                         
-                        if (abh != null)
+                        if (dropTarget != null)
                         {
-                           app.customObject = abh.Value;
+                           app.customObject = dropTarget.Value;
                         } 
                     }
 
@@ -1200,7 +1200,7 @@ namespace Janus.Windows.Schedule
                         MoveSelected(durat, owner);
                     }
                 }                
-                else if(IsResourceAware && abh != null && !abh.Contains(draggedAppointment.customObject))
+                else if(IsResourceAware && dropTarget != null && !dropTarget.Contains(draggedAppointment.customObject))
                 {
                     // The previous owner is captured once and passed to every DroppingAppointment
                     // event.
@@ -1208,7 +1208,7 @@ namespace Janus.Windows.Schedule
                     foreach(ScheduleAppointment app in ss)
                     {
                         object lastOwner = app.customObject;
-                        app.customObject = abh.Value;
+                        app.customObject = dropTarget.Value;
                         DroppingAppointmentEventArgs args = new DroppingAppointmentEventArgs(app, app.StartTime, app.EndTime, previousOwner);
                         OnDroppingAppointment(args);
                         if(!args.Cancel)
@@ -1219,8 +1219,8 @@ namespace Janus.Windows.Schedule
                             {
                                 // Restored first, so that setting Owner is a change that reaches the data.
                                 app.customObject = lastOwner;
-                                app.Owner = abh.Value;
-                                if (abh.Contains(app.Owner))
+                                app.Owner = dropTarget.Value;
+                                if (dropTarget.Contains(app.Owner))
                                 {
                                     appointmentsLayoutDirty = true;
                                     SetAppointmentData(app.dataRow, app, EditType.Change);

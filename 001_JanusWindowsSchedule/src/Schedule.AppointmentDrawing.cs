@@ -1064,10 +1064,10 @@ namespace Janus.Windows.Schedule
 				afe = null;
 			}
 
-			if (ags != null)
+			if (themeHelper != null)
 			{
-				ags.ReleaseResources();
-				ags = null;
+				themeHelper.ReleaseResources();
+				themeHelper = null;
 			}
 
 			if (this.afk != null)
@@ -1153,7 +1153,7 @@ namespace Janus.Windows.Schedule
 						
 			// The theme helper is created lazily and shared with DrawVertDaySeparator. Magenta
 			// pixels become transparent.
-			if (ags == null)
+			if (themeHelper == null)
 			{
 				Bitmap nf1 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
 				Bitmap nf2 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
@@ -1164,7 +1164,7 @@ namespace Janus.Windows.Schedule
 				if (nf2 != null)
 					nf2.MakeTransparent(System.Drawing.Color.Magenta);
 
-				ags = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
+				themeHelper = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
 			}
 
 			Brush br = null;
@@ -1174,10 +1174,10 @@ namespace Janus.Windows.Schedule
 				return;
 
 			if (vs == VisualStyle.Office2003)
-				br = new LinearGradientBrush(rc, ags.partSeparatorStartColor, ags.partSeparatorEndColor, 0f);
+				br = new LinearGradientBrush(rc, themeHelper.partSeparatorStartColor, themeHelper.partSeparatorEndColor, 0f);
 			
 			else
-				br = ags.GetPartSeparatorBrush(rc, 0);
+				br = themeHelper.GetPartSeparatorBrush(rc, 0);
 
 			if (br != null)
 			{
@@ -1196,7 +1196,7 @@ namespace Janus.Windows.Schedule
 			VisualStyle vs = GetCachedVisualStyle(ScheduleArea.AllDayArea);
 		
 			
-			if (ags == null)
+			if (themeHelper == null)
 			{
 				Bitmap nf1 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_SYSTEM);
 				Bitmap nf2 = ScheduleResources.Bitmap(typeof(Schedule), ScheduleConstants.BITMAP_HIGHLIGHTED);
@@ -1207,15 +1207,15 @@ namespace Janus.Windows.Schedule
 				if (nf2 != null)
 					nf2.MakeTransparent(System.Drawing.Color.Magenta);
 
-				ags = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
+				themeHelper = new VisualStyleThemeHelper(nf1, nf2, ForceThemeMode());
 			}
 			Brush br = null;
 
 			if (vs == VisualStyle.Office2003)
-				br = new SolidBrush(ags.daySeparatorColor);
+				br = new SolidBrush(themeHelper.daySeparatorColor);
 
 			else
-				br = ags.GetDaySeparatorBrush(rc);
+				br = themeHelper.GetDaySeparatorBrush(rc);
 
 			if (br != null)
 			{

@@ -400,7 +400,7 @@ namespace Janus.Windows.Schedule
                                 return;
                         }
 
-                        b(ev.NewIndex);
+                        OnSourceRowAdded(ev.NewIndex);
                     }
                     break;
 
@@ -445,7 +445,7 @@ namespace Janus.Windows.Schedule
             }
             set
             {
-                c(value == null);
+                SetAutoMapFields(value == null);
 
                 if (value == null)
                     dataSource = null;
@@ -489,8 +489,8 @@ namespace Janus.Windows.Schedule
         // binding operation helper method
         private void SetDataConnection(object newDataSource, BindingMemberInfo newBindingMemberInfo, bool force)
         {
-            if (N())
-                c(newDataSource == null);
+            if (UsesAutoTable())
+                SetAutoMapFields(newDataSource == null);
 
             if (bindingSuspended)
             {
@@ -508,7 +508,7 @@ namespace Janus.Windows.Schedule
             // When N() is set, the passed source and member aren't stored, and binding goes
             // through aea, which CreateAutoTable() creates when it is missing. Without a BindingContext, a fresh
             // one is used.
-            if (!N())
+            if (!UsesAutoTable())
             {
                 bool dataSourceChanged = dataSource != newDataSource;
                 bool dataMemberChanged = !dataMember.Equals(newBindingMemberInfo);
@@ -540,7 +540,7 @@ namespace Janus.Windows.Schedule
 
                     // wire a new one, if any...
                     if (dataSourceChanged || dataMemberChanged || force)
-                        a(currencyManager);
+                        SetCurrencyManager(currencyManager);
                 }
             }
             else
@@ -555,12 +555,12 @@ namespace Janus.Windows.Schedule
                     if (BindingContext != null)
                     {
                         if (force)
-                            a((CurrencyManager)BindingContext[autoTable]);
+                            SetCurrencyManager((CurrencyManager)BindingContext[autoTable]);
                     }
                     else
                     {
                         BindingContext context = new BindingContext();
-                        a((CurrencyManager)context[autoTable]);
+                        SetCurrencyManager((CurrencyManager)context[autoTable]);
                     }
                 }
             }

@@ -41,7 +41,7 @@ namespace Janus.Windows.Schedule
 						this.AlignRangeToInterval();
 						this.interval = value;
 						this.RefreshHours();
-						this.f(null);
+						this.Relayout(null);
 						// The first visible time goes through b() so that it fits the new slot
 						// size.
 						this.FirstVisibleTime = this.b(this.FirstVisibleTime);
@@ -133,7 +133,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.view == ScheduleView.DayView)
 			{
-				this.ar();
+				this.StepBackOneDay();
 				return;
 			}
 
@@ -165,7 +165,7 @@ namespace Janus.Windows.Schedule
 			this.firstVisibleRow = base.verticalScroll.Value;
 			this.currentDate = this.currentDate.AddDays(iday);
 			this.appointmentsLayoutDirty = true;
-			this.f(null);
+			this.Relayout(null);
 			Invalidate();
 		}
 
@@ -198,7 +198,7 @@ namespace Janus.Windows.Schedule
 				this.firstVisibleRow = value;
 				this.currentDate = date;
 				this.appointmentsLayoutDirty = true;
-				this.f(null);
+				this.Relayout(null);
 				OnScroll(EventArgs.Empty);
 				Invalidate();
 			}
@@ -356,9 +356,9 @@ namespace Janus.Windows.Schedule
 						// In day view the stored vertical position is aci.c(), or 0 when aci is
 						// null.
 						int t = 0;
-						if (this.aci != null)
+						if (this.timeRowScroll != null)
 						{
-							t = this.aci.c();
+							t = this.timeRowScroll.GetPosition();
 						}
 						base.verticalScroll.Value = t;
 						break;
@@ -382,7 +382,7 @@ namespace Janus.Windows.Schedule
 				case 0:
 					if (this.view == ScheduleView.DayView)
 					{
-						this.ar();
+						this.StepBackOneDay();
 					}
 					else
 					{
@@ -392,7 +392,7 @@ namespace Janus.Windows.Schedule
 				case 1:
 					if (this.view != ScheduleView.DayView && !this.ContinuousScroll)
 					{
-						this.k();
+						this.StepBack();
 					}
 					if (this.ContinuousScroll) ScrollToPreviousDate();
 					return;
@@ -795,7 +795,7 @@ namespace Janus.Windows.Schedule
 		}
 		private bool ShouldDataSourceValueSet(string newValue)
 		{
-			if (this.N())
+			if (this.UsesAutoTable())
 			{
 				// When N() is true, the names returned by R, Q, O, P and S are left out of the
 				// field list.
@@ -945,7 +945,7 @@ namespace Janus.Windows.Schedule
 							// the typed character becomes its first text.
 							if (this.view == ScheduleView.DayView)
 							{
-								this.a((Graphics)null);
+								this.RelayoutDayView((Graphics)null);
 								this.o();
 							}
 							else if (this.view == ScheduleView.WeekView)
@@ -1050,7 +1050,7 @@ namespace Janus.Windows.Schedule
 			}
 			// When no edge is hit, the direction flags are cleared. If agv is set and the cursor
 			// is outside agw, the drop on agw is undone.
-			this.au();
+			this.ClearDropAction();
 			this.autoScrollVertical = false;
 			this.autoScrollForward = false;
 			if (this.scrolling)
@@ -1188,7 +1188,7 @@ namespace Janus.Windows.Schedule
 			// but 16:45 does not.
 			if (date >= date.Date.Add(this.workingHourStart))
 				if ((date.Add(unitSpan) <= date.Date.Add(this.workingHourEnd)) &&
-					(this.a(date.DayOfWeek) & this.workWeek) != 0)
+					(this.ToWorkWeekFlag(date.DayOfWeek) & this.workWeek) != 0)
 					return true;
 			return false;
 		}

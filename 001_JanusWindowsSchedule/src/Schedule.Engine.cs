@@ -52,9 +52,9 @@ namespace Janus.Windows.Schedule
 		internal ScheduleRowScroll(Schedule schedule) { this.schedule = schedule; }
 		internal int Value { get { ScheduleScrollBar bar = this.schedule.verticalScroll; return bar != null ? bar.Value : this.schedule.firstVisibleRow; } }
 		internal int GetTopRow() { return this.Value; }
-		internal int c() { return this.Value; }
+		internal int GetPosition() { return this.Value; }
 		/// The first visible time of the day view.
-		internal DateTime a() { return this.schedule.GetFirstVisibleTime(this.Value); }
+		internal DateTime GetFirstVisibleTime() { return this.schedule.GetFirstVisibleTime(this.Value); }
 	}
 
 	/// The owner a drag is over: its value and whether a value belongs to it.
@@ -81,17 +81,17 @@ namespace Janus.Windows.Schedule
 		#region fields named by the parts
 		private Bitmap aff;
 		private Bitmap afe;
-		private VisualStyleThemeHelper ags;
+		private VisualStyleThemeHelper themeHelper;
 		private ScrollBarStyle hb = new ScrollBarStyle();
 		private System.Windows.Forms.Timer yv;
 		private System.Windows.Forms.Timer xw;
 		private IDisposable xv;
 		private ScheduleLayout adf;
-		private ScheduleRowScroll aciValue;
-		private ScheduleRowScroll aci { get { if (this.aciValue == null) this.aciValue = new ScheduleRowScroll(this); return this.aciValue; } set { this.aciValue = value; } }
+		private ScheduleRowScroll timeRowScrollValue;
+		private ScheduleRowScroll timeRowScroll { get { if (this.timeRowScrollValue == null) this.timeRowScrollValue = new ScheduleRowScroll(this); return this.timeRowScrollValue; } set { this.timeRowScrollValue = value; } }
 		private ScheduleAppointmentOwner dropOwner;
 		/// The owner under the drop position (resource-aware drags).
-		private DropTarget abh { get { return new DropTarget(this.dropOwner); } }
+		private DropTarget dropTarget { get { return new DropTarget(this.dropOwner); } }
 		private ScheduleAppointmentIndex appointmentIndex = new ScheduleAppointmentIndex();
 		private ImageMatrix imgMatrix;
 		private UIEffects uiEffects;
@@ -150,22 +150,22 @@ namespace Janus.Windows.Schedule
 			return date.Date.AddDays(-diff);
 		}
 
-		private DateTime f(DateTime date) { return this.GetCurrentDate(date); }
-		private void f(Graphics g) { this.UpdateLayout(g); }
+		private DateTime ToCurrentDate(DateTime date) { return this.GetCurrentDate(date); }
+		private void Relayout(Graphics g) { this.UpdateLayout(g); }
 
 		private void SetPendingDate(DateTime date) { this.currentDate = date.Date; this.appointmentsLayoutDirty = true; }
 		private void SynchronizeDateRange() { this.UpdateVisibleDates(); }
 		private void RebuildWeeks() { this.appointmentsLayoutDirty = true; this.UpdateLayout(null); }
 
 		/// Previous/next page of dates (day view: one visible-days page).
-		private void ar() { this.Date = this.currentDate.AddDays(-1); }
-		private void k() { this.Date = this.currentDate.AddDays(this.view == ScheduleView.MonthView ? -7 : -1); }
+		private void StepBackOneDay() { this.Date = this.currentDate.AddDays(-1); }
+		private void StepBack() { this.Date = this.currentDate.AddDays(this.view == ScheduleView.MonthView ? -7 : -1); }
 		private void aH() { this.Invalidate(); }
-		private void au() { this.SetDropAction(null); }
+		private void ClearDropAction() { this.SetDropAction(null); }
 		private void aC() { this.Invalidate(); }
 		private void o() { this.Invalidate(); }
 		private void w() { this.Invalidate(); }
-		internal void m() { this.appointmentsLayoutDirty = true; this.Invalidate(); }
+		internal void InvalidateAppointmentsLayout() { this.appointmentsLayoutDirty = true; this.Invalidate(); }
 
 		/// The calendar's "go to date" hand-off: shows the date in the current view.
 		internal void Assistant(DateTime date) { this.Date = date; }
@@ -434,7 +434,7 @@ namespace Janus.Windows.Schedule
 		/// Accepts an appointment into the collection: it gets this Schedule. On a bound Schedule an
 		/// appointment added in code (no row of the list behind it; occurrences are not stored) gets a
 		/// new row of the list, written from it, and stands for that row as the rows read from the list do.
-		internal bool w(ScheduleAppointment app)
+		internal bool AcceptAppointment(ScheduleAppointment app)
 		{
 			if (app == null) return false;
 			if (this.listManager != null && app.recurrenceState != RecurrenceState.Occurrence && app.DataRow == null)
@@ -455,7 +455,7 @@ namespace Janus.Windows.Schedule
 		/// Whether binding goes through the Schedule's own table (CreateAutoTable). The appointments
 		/// added in code are not written to that table, so a reload from it would drop them; the
 		/// unbound Schedule keeps them in its collection instead and this stays false.
-		private bool N() { return false; }
+		private bool UsesAutoTable() { return false; }
 		private string R() { return this.GetStartMember(); }
 		private string Q() { return this.GetEndMember(); }
 		private string O() { return this.GetOwnerMember(); }
@@ -465,35 +465,35 @@ namespace Janus.Windows.Schedule
 
 		#region keyboard and editor helpers (Schedule.MouseAndEditing)
 		/// Tab between appointments is not handled here; the key goes to the form.
-		private bool b(Keys key) { return false; }
+		private bool HandleTabKey(Keys key) { return false; }
 		/// Keys that only move the caret are handled by the caller.
-		private void a(Keys key) { }
+		private void HandleCaretKey(Keys key) { }
 		/// The date next to (forward=false) or before (forward=true) a day column.
-		private DateTime a(bool previous, DayColumn column) { return column.GetDate().AddDays(previous ? -1 : 1); }
+		private DateTime GetAdjacentDate(bool previous, DayColumn column) { return column.GetDate().AddDays(previous ? -1 : 1); }
 		/// Removes the in-place editor from the Schedule's controls.
-		private void a(Control editor, bool remove) { if (remove && editor != null && this.Controls.Contains(editor)) this.Controls.Remove(editor); }
+		private void RemoveEditorControl(Control editor, bool remove) { if (remove && editor != null && this.Controls.Contains(editor)) this.Controls.Remove(editor); }
 		/// Whether the typed text may start an appointment (the ValidatingAppointmentText handlers run in the text setter).
-		private bool b(ScheduleAppointment appointment, string text) { return appointment != null; }
+		private bool ValidateAppointmentText(ScheduleAppointment appointment, string text) { return appointment != null; }
 		/// The edited text was written back to the appointment.
-		private void y(ScheduleAppointment appointment) { if (appointment != null) this.FireAppointmentChanged(appointment, AppointmentChange.Text); }
+		private void NotifyTextChanged(ScheduleAppointment appointment) { if (appointment != null) this.FireAppointmentChanged(appointment, AppointmentChange.Text); }
 		/// The header under the mouse (pop-up header appearance).
 		private HeaderItem hotHeader;
-		private void a(HeaderItem header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
+		private void SetHotHeader(HeaderItem header) { if (this.hotHeader != header) { this.hotHeader = header; if (this.headerControl != null) this.headerControl.Invalidate(); } }
 		#endregion
 
 		#region data binding helpers (Schedule.DataBinding, Schedule.DataFields)
 		/// Reads the appointments of the bound list again, with the column descriptors of the current members.
 		private void LoadAppointments() { this.BindingFieldsChanged(); this.RefreshData(); }
 		/// Wires a currency manager: it becomes the list the appointments are read from.
-		private void a(CurrencyManager manager) { this.currencyManager = manager; this.ListManager = manager; }
+		private void SetCurrencyManager(CurrencyManager manager) { this.currencyManager = manager; this.ListManager = manager; }
 		/// A row was added to the bound list.
-		private void b(int index) { if (index >= 0) this.AddAppointmentFromSource(index); }
+		private void OnSourceRowAdded(int index) { if (index >= 0) this.AddAppointmentFromSource(index); }
 		/// Unbound (true) the Schedule keeps its appointments in its own table; bound (false) it reads the data source's columns.
-		private void c(bool autoMap) { this.AutoMapFields = autoMap; }
+		private void SetAutoMapFields(bool autoMap) { this.AutoMapFields = autoMap; }
 		/// Area styles changed: cached style objects are dropped.
 		private void c() { this.Invalidate(); }
 		/// Relayout of the day view before a typed character starts an appointment.
-		private void a(Graphics g) { this.UpdateLayout(g); }
+		private void RelayoutDayView(Graphics g) { this.UpdateLayout(g); }
 		/// Scrolls so that a time row (relative to the first visible one) shows.
 		private void EnsureVisible(int row) { if (this.verticalScroll != null) this.SetVScrollValues(this.verticalScroll.Minimum, this.verticalScroll.Maximum, this.verticalScroll.LargeChange, Math.Max(this.verticalScroll.Minimum, row)); }
 		private void InitializeAppointmentEditing(DateRange range) { this.selectionRange = range; this.Invalidate(); }
@@ -502,15 +502,15 @@ namespace Janus.Windows.Schedule
 		private void Update(Graphics g) { this.Update(); }
 		private void OnMouseMove(int x, int y) { this.OnMouseMove(new MouseEventArgs(MouseButtons.None, 0, x, y, 0)); }
 		/// The workWeek flag of a day.
-		private ScheduleDayOfWeek a(DayOfWeek day) { return (ScheduleDayOfWeek)(1 << (int)day); }
+		private ScheduleDayOfWeek ToWorkWeekFlag(DayOfWeek day) { return (ScheduleDayOfWeek)(1 << (int)day); }
 		internal void SaveLayoutFile(JanusLayoutWriter writer, PersistenceMode mode) { this.Layout(writer, mode); }
 		#endregion
 
 		#region renderer hand-offs
 		/// A double click on an appointment box: the in-place editor opens on it.
-		internal void x(ScheduleAppointment appointment) { if (appointment != null) this.InitializeAppointmentEditing(this.FindRenderer(appointment)); }
+		internal void EditAppointmentInPlace(ScheduleAppointment appointment) { if (appointment != null) this.InitializeAppointmentEditing(this.FindRenderer(appointment)); }
 		/// A drag of an appointment box starts at the given date and mouse position.
-		internal void a(ScheduleAppointment appointment, DateTime date, Point mouseDown)
+		internal void BeginDragAppointment(ScheduleAppointment appointment, DateTime date, Point mouseDown)
 		{
 			this.draggedAppointment = appointment;
 			this.dragDate = date;

@@ -132,7 +132,7 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						dateTime = selectionRange.Start;
-						homeTarget = f(dateTime.Date);
+						homeTarget = ToCurrentDate(dateTime.Date);
 						a(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
 					}
 					if (homeTarget > DateTime.MinValue)
@@ -151,7 +151,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (acceptsTab)
 						{
-							if (b(keyData))
+							if (HandleTabKey(keyData))
 							{
 								return true;
 							}
@@ -184,7 +184,7 @@ namespace Janus.Windows.Schedule
 							{
 								return true;
 							}
-							dateTime = a(true, column);
+							dateTime = GetAdjacentDate(true, column);
 							dateTime = dateTime.Date;
 							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
@@ -213,7 +213,7 @@ namespace Janus.Windows.Schedule
 							{
 								return true;
 							}
-							dateTime = a(false, column);
+							dateTime = GetAdjacentDate(false, column);
 							dateTime = dateTime.Date;
 							timeSpan = dateTime.Subtract(caretDate.Date);
 						}
@@ -341,7 +341,7 @@ namespace Janus.Windows.Schedule
 							{
 								a(new DateRange(caretDate, caretDate.AddDays(1.0)));
 							}
-							a(keyData);
+							HandleCaretKey(keyData);
 							w();
 							Invalidate();
 						}
@@ -504,7 +504,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (appointmentEditor != null)
 			{
-				a((Control)appointmentEditor, true);
+				RemoveEditorControl((Control)appointmentEditor, true);
 				editing = false;
 				appointmentEditor.Dispose();
 				appointmentEditor = null;
@@ -531,7 +531,7 @@ namespace Janus.Windows.Schedule
 			// If the text matches ignoring case, the appointment's own casing is used. The caret
 			// is placed at the end.
 			bool matchesIgnoringCase = string.Compare(item.Appointment.Text, text, ignoreCase: true) == 0;
-			if (b(item.Appointment, text))
+			if (ValidateAppointmentText(item.Appointment, text))
 			{
 				if (matchesIgnoringCase)
 				{
@@ -619,9 +619,9 @@ namespace Janus.Windows.Schedule
 				if (appointmentEditor != null)
 				{
 					keepEditor = false;
-					a((Control)appointmentEditor, true);
+					RemoveEditorControl((Control)appointmentEditor, true);
 					appointmentEditor.solteza_Appointment.Text = appointmentEditor.solteza_vTextbox.Text;
-					y(appointmentEditor.solteza_Appointment);
+					NotifyTextChanged(appointmentEditor.solteza_Appointment);
 					editing = false;
 					editedAppointment = null;
 					if (appointmentEditor != null)
@@ -639,7 +639,7 @@ namespace Janus.Windows.Schedule
 				appointmentEditor = editor;
 				if (appointmentEditor != null)
 				{
-					a((Control)appointmentEditor, false);
+					RemoveEditorControl((Control)appointmentEditor, false);
 				}
 			}
 		}
@@ -777,9 +777,9 @@ namespace Janus.Windows.Schedule
 			{
 				if (view == ScheduleView.DayView)
 				{
-					if (aci != null)
+					if (timeRowScroll != null)
 					{
-						return aci.a().TimeOfDay;
+						return timeRowScroll.GetFirstVisibleTime().TimeOfDay;
 					}
 					return firstVisibleTime;
 				}
@@ -793,14 +793,14 @@ namespace Janus.Windows.Schedule
 				{
 					value = b(value);
 					firstVisibleTime = value;
-					aci = null;
+					timeRowScroll = null;
 					hourScrollPosition = -1;
 					RefreshHours();
 				}
 				else
 				{
 					firstVisibleTime = value;
-					aci = null;
+					timeRowScroll = null;
 					hourScrollPosition = -1;
 					RefreshHours();
 				}
@@ -955,7 +955,7 @@ namespace Janus.Windows.Schedule
 
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
-			au();
+			ClearDropAction();
 			dragEntered = false;
 			foreach (AppointmentRenderer item in dayItems)
 			{
@@ -1147,7 +1147,7 @@ namespace Janus.Windows.Schedule
 				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
 				{
 					HeaderItem header = this.GetHeaderFromPoint(point.X, point.Y);
-					a(header);
+					SetHotHeader(header);
 				}
 				if (e.Button == MouseButtons.Left && multiSelect && selectionStart > DateTime.MinValue && !selectingRange)
 				{
@@ -1226,7 +1226,7 @@ namespace Janus.Windows.Schedule
 				d(DateTime.MinValue);
 				a((Cursor)null);
 			}
-			a((HeaderItem)null);
+			SetHotHeader((HeaderItem)null);
 		}
 
 		/// <summary>

@@ -887,7 +887,7 @@ namespace Janus.Windows.Schedule
 				appointment.layoutColumn = slotColumns.IndexOf(sa);
 				// Y is the first slot times the row height aar, below the helper control when
 				// there is one, and shifted up by the rows scrolled past.
-				appointment.layoutRow = (position * rowHeight) + yStartVal - (aci.GetTopRow() * rowHeight);
+				appointment.layoutRow = (position * rowHeight) + yStartVal - (timeRowScroll.GetTopRow() * rowHeight);
 				appointment.layoutRowCount = renderDuration * rowHeight;
 
 				AddViewableAppointment(appointment, startDate, position, renderDuration, ownerRect);

@@ -291,7 +291,7 @@ namespace Janus.Windows.Schedule
 		}
 		public void Insert(int index, ScheduleAppointment appointment)
 		{
-			if (schedule.w(appointment))
+			if (schedule.AcceptAppointment(appointment))
 			{
 				appointment.appointmentCollection = this;
 				int j;
@@ -885,7 +885,7 @@ namespace Janus.Windows.Schedule
 		}
 		internal void RefreshSchedule()
 		{
-			schedule.m();
+			schedule.InvalidateAppointmentsLayout();
 		}
 		internal void NotifyAppointmentChanged(ScheduleAppointment scheduleappointment)
 		{
@@ -912,7 +912,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal void AddInternal(ScheduleAppointment scheduleappointment)
 		{
-			if (!notifySchedule || schedule.w(scheduleappointment))
+			if (!notifySchedule || schedule.AcceptAppointment(scheduleappointment))
 			{
 				scheduleappointment.appointmentCollection = this;
 				if (notifySchedule)
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.Schedule
 				}
 				throw new InvalidOperationException(shrt);
 			}
-			if (!notifySchedule || schedule.w(appointment))
+			if (!notifySchedule || schedule.AcceptAppointment(appointment))
 			{
 				// When b() holds, the pending row edit is committed here on acceptance and
 				// cancelled in the else branch on rejection. In both cases the links to ajb and
