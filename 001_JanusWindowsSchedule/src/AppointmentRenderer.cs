@@ -1570,7 +1570,7 @@ namespace Janus.Windows.Schedule
 
 		public void OnMouseLeave(EventArgs e)
 		{
-			this.schedule.a((Cursor)null);
+			this.schedule.SetPreviousCursor((Cursor)null);
 			this.DisposeToolTip();
 		}
 
@@ -1767,25 +1767,25 @@ namespace Janus.Windows.Schedule
 					this.clickedInBody = false;
 					if ((this.allowDrag & AllowAppointmentDrag.Move) != 0)
 					{
-						this.schedule.a(System.Windows.Forms.Cursors.SizeAll);
+						this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeAll);
 						this.dragType = DragType.Move;
 					}
 				}
                 //Prepare resizing of the end
 				else if ((mouseArgs.Y >= (this.Bounds.Bottom - resizeBand)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
-					this.schedule.a(System.Windows.Forms.Cursors.SizeNS);
+					this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeNS);
 					this.dragType = DragType.ResizeRight;
 				}
                 //Resize from Above(Begin)
 				else if ((mouseArgs.Y <= (this.Bounds.Top + resizeBand)) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
-					this.schedule.a(System.Windows.Forms.Cursors.SizeNS);
+					this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeNS);
 					this.dragType = DragType.ResizeLeft;
 				}
 				else
 				{
-					this.schedule.a((Cursor)null);
+					this.schedule.SetPreviousCursor((Cursor)null);
 					this.dragType = DragType.Move;
 				}
 			}
@@ -1797,26 +1797,26 @@ namespace Janus.Windows.Schedule
 				if ((mouseArgs.X <= (this.Bounds.Left + 5)) && this.hasLeftBound && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
 					this.dragType = DragType.ResizeLeft;
-					this.schedule.a(System.Windows.Forms.Cursors.SizeWE);
+					this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeWE);
 				}
 				else if ((mouseArgs.X >= (this.Bounds.Right - 5)) && (this.hasRightBound || this.IsSelected) && (this.allowDrag & AllowAppointmentDrag.Resize) != 0)
 				{
 					this.dragType = DragType.ResizeRight;
-					this.schedule.a(System.Windows.Forms.Cursors.SizeWE);
+					this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeWE);
 				}
 				else if (this.timeRectangle.Contains(mouseArgs.X, mouseArgs.Y))
 				{
 					this.clickedInBody = false;
 					if ((this.allowDrag & AllowAppointmentDrag.Move) != 0)
 					{
-						this.schedule.a(System.Windows.Forms.Cursors.SizeAll);
+						this.schedule.SetPreviousCursor(System.Windows.Forms.Cursors.SizeAll);
 						this.dragType = DragType.Move;
 					}
 				}
 				else
 				{
 					this.dragType = DragType.Move;
-					this.schedule.a((Cursor)null);
+					this.schedule.SetPreviousCursor((Cursor)null);
 				}
 			}
 			// Publishes the chosen drag type so that the schedule and OnDragOver can read it.
@@ -1829,8 +1829,8 @@ namespace Janus.Windows.Schedule
 			this.mouseDown = true;
 			//Dragging-Object.
 			this.mouseDownPosition = Cursor.Position;
-			this.schedule.c(this.appointment);
-			this.schedule.b(this);
+			this.schedule.SelectWithModifierKeys(this.appointment);
+			this.schedule.CommitOtherEditor(this);
 			this.schedule.pressedRenderer = this;
 		}
 
@@ -2018,7 +2018,7 @@ namespace Janus.Windows.Schedule
 		internal void BeginTextEdit()
 		{
 			if (this.schedule != null && this.appointment != null)
-				this.schedule.a(this, this.appointment.text);
+				this.schedule.OpenAppointmentEditor(this, this.appointment.text);
 		}
 
 		//---------------------------------------------------EVENTS
@@ -2032,7 +2032,7 @@ namespace Janus.Windows.Schedule
 			{
 				// Passes this renderer to the schedule's a method together with the appointment's
 				// ajm value.
-				this.schedule.a(this, this.appointment.text);
+				this.schedule.OpenAppointmentEditor(this, this.appointment.text);
 			}
 		}
 

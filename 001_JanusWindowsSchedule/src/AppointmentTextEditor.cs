@@ -75,7 +75,7 @@ namespace Janus.Windows.Schedule
 			// Escape drops the edited text.
 			if (keyData == Keys.Escape)
 			{
-				solteza_schedule.b(solteza_Appointment);
+				solteza_schedule.CancelAppointmentEditor(solteza_Appointment);
 				return true;
 			}
 		

@@ -44,7 +44,7 @@ namespace Janus.Windows.Schedule
 						this.Relayout(null);
 						// The first visible time goes through b() so that it fits the new slot
 						// size.
-						this.FirstVisibleTime = this.b(this.FirstVisibleTime);
+						this.FirstVisibleTime = this.ClampToVisibleHours(this.FirstVisibleTime);
 					}
 					else
 					{
@@ -71,7 +71,7 @@ namespace Janus.Windows.Schedule
 			if (max <= min)
 				max += this.minuteInterval;
 
-			this.a(tmpStart, this.selectionRange.End.Date.AddMinutes(max));
+			this.SetSelectionRange(tmpStart, this.selectionRange.End.Date.AddMinutes(max));
 
 			this.selectionStart = this.selectionRange.Start;
 			this.caretDate = this.selectionStart;
@@ -709,7 +709,7 @@ namespace Janus.Windows.Schedule
 					{
 						// The owner is looked up at the cursor's x just below zo, so it does not
 						// depend on the cursor's y.
-						ScheduleAppointmentOwner cs = this.c(point.X + ClientRectangle.Left + 1, this.headerHeight + 10);
+						ScheduleAppointmentOwner cs = this.FindColumnOwnerAt(point.X + ClientRectangle.Left + 1, this.headerHeight + 10);
 						if (cs != null)
 						{
 							if (this.dragType == DragType.ResizeRight)
@@ -875,7 +875,7 @@ namespace Janus.Windows.Schedule
 				{
 					Point mpoint = Cursor.Position;
 					mpoint = PointToClient(mpoint);
-					DateTime StartTime = this.a(mpoint);
+					DateTime StartTime = this.HitTestDate(mpoint);
 					DateTime EndTime;
 					// A point off the time grid returns without adding an appointment or raising
 					// DoubleClick. Otherwise the new appointment is one slot long, for example
@@ -940,7 +940,7 @@ namespace Janus.Windows.Schedule
 								this.EnsureVisible(this.selectionRange.Start);
 							this.editedAppointment = sa;
 							this.appointmentsLayoutDirty = true;
-							this.c(sa);
+							this.SelectWithModifierKeys(sa);
 							// Layout is redone before a(sa) looks up the appointment's button, and
 							// the typed character becomes its first text.
 							if (this.view == ScheduleView.DayView)
@@ -956,10 +956,10 @@ namespace Janus.Windows.Schedule
 							{
 								this.NotifyAppointmentsChanged();
 							}
-							AppointmentRenderer sb = this.a(sa);
+							AppointmentRenderer sb = this.FindAppointmentItem(sa);
 							if (sb != null)
 							{
-								this.a(sb, e.KeyChar.ToString());
+								this.OpenAppointmentEditor(sb, e.KeyChar.ToString());
 							}
 							Invalidate();
 						}
@@ -1205,7 +1205,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				DateTime dt = this.a(point);
+				DateTime dt = this.HitTestDate(point);
 				if (!dt.Equals(DateTime.MinValue))
 				{
 					this.selectionStart = dt;
@@ -1266,7 +1266,7 @@ namespace Janus.Windows.Schedule
 						object sii = null;
 						if (this.GroupsByOwner())
 						{
-							sii = this.c(point.X, point.Y).Value;
+							sii = this.FindColumnOwnerAt(point.X, point.Y).Value;
 						}
 						if (dt != this.dragDate ||
 							(sii != null && !sii.Equals(this.draggedAppointment.Owner)))

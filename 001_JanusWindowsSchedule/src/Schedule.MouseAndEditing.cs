@@ -88,20 +88,20 @@ namespace Janus.Windows.Schedule
 						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
 						// 30, the slot is 16:30–17:00.
 						endTarget = endBaseDay.Add(workingHourEnd.Subtract(new TimeSpan(0, minuteInterval, 0)));
-						a(new DateRange(endTarget, endTarget.AddMinutes(minuteInterval)));
+						SetSelectionRange(new DateRange(endTarget, endTarget.AddMinutes(minuteInterval)));
 						EnsureVisible(endTarget);
 					}
 					else if (view == ScheduleView.WeekView)
 					{
 						dateTime = currentDate;
 						endTarget = dateTime.Date.AddDays(6.0);
-						a(new DateRange(endTarget, endTarget.AddDays(1.0)));
+						SetSelectionRange(new DateRange(endTarget, endTarget.AddDays(1.0)));
 					}
 					else
 					{
 						dateTime = selectionRange.Start;
 						endTarget = EndDay(dateTime.Date);
-						a(new DateRange(endTarget, endTarget.AddDays(1.0)));
+						SetSelectionRange(new DateRange(endTarget, endTarget.AddDays(1.0)));
 					}
 					// Anchor and caret move only when a date was found. MinValue means no date.
 					if (endTarget > DateTime.MinValue)
@@ -120,20 +120,20 @@ namespace Janus.Windows.Schedule
 					if (view == ScheduleView.DayView)
 					{
 						homeTarget = homeBaseDay.Add(workingHourStart);
-						a(new DateRange(homeTarget, homeTarget.AddMinutes(minuteInterval)));
+						SetSelectionRange(new DateRange(homeTarget, homeTarget.AddMinutes(minuteInterval)));
 						EnsureVisible(homeTarget);
 					}
 					else if (view == ScheduleView.WeekView)
 					{
 						homeTarget = currentDate;
 						homeTarget = homeTarget.Date;
-						a(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
+						SetSelectionRange(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
 					}
 					else
 					{
 						dateTime = selectionRange.Start;
 						homeTarget = ToCurrentDate(dateTime.Date);
-						a(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
+						SetSelectionRange(new DateRange(homeTarget, homeTarget.AddDays(1.0)));
 					}
 					if (homeTarget > DateTime.MinValue)
 					{
@@ -179,7 +179,7 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Left:
 						if (view == ScheduleView.WeekView)
 						{
-							DayColumn column = c(caretDate.Date);
+							DayColumn column = FindDayColumn(caretDate.Date);
 							if (column == null)
 							{
 								return true;
@@ -208,7 +208,7 @@ namespace Janus.Windows.Schedule
 					case Keys.Shift | Keys.Right:
 						if (view == ScheduleView.WeekView)
 						{
-							DayColumn column = c(caretDate.Date);
+							DayColumn column = FindDayColumn(caretDate.Date);
 							if (column == null)
 							{
 								return true;
@@ -281,7 +281,7 @@ namespace Janus.Windows.Schedule
 						// a(timeSpan) rejects moves outside aev and aeu. A zero offset, which
 						// comes from a key the switch did not handle, changes nothing but is still
 						// consumed.
-						if (a(timeSpan) && timeSpan != TimeSpan.Zero)
+						if (IsCaretMoveInRange(timeSpan) && timeSpan != TimeSpan.Zero)
 						{
 							caretDate = caretDate.Add(timeSpan);
 							// abn has moved before the anchor aca, so the range runs from abn to
@@ -295,11 +295,11 @@ namespace Janus.Windows.Schedule
 								}
 								if (view == ScheduleView.DayView)
 								{
-									a(new DateRange(caretDate, selectionStart.AddMinutes(minuteInterval)));
+									SetSelectionRange(new DateRange(caretDate, selectionStart.AddMinutes(minuteInterval)));
 								}
 								else
 								{
-									a(new DateRange(caretDate, selectionStart.AddDays(1.0)));
+									SetSelectionRange(new DateRange(caretDate, selectionStart.AddDays(1.0)));
 								}
 							}
 							else if (caretDate > selectionStart)
@@ -318,11 +318,11 @@ namespace Janus.Windows.Schedule
 									{
 										caretDate = caretDate.Add(timeSpan);
 									}
-									a(new DateRange(selectionRange.Start, caretDate));
+									SetSelectionRange(new DateRange(selectionRange.Start, caretDate));
 								}
 								else
 								{
-									a(new DateRange(selectionRange.Start, caretDate.AddDays(1.0)));
+									SetSelectionRange(new DateRange(selectionRange.Start, caretDate.AddDays(1.0)));
 								}
 							}
 							else if (caretDate == selectionStart && view == ScheduleView.DayView)
@@ -330,16 +330,16 @@ namespace Janus.Windows.Schedule
 								if (timeSpan < TimeSpan.Zero && keyData == (Keys.Shift | Keys.Up))
 								{
 									caretDate = caretDate.Add(timeSpan);
-									a(new DateRange(caretDate, selectionRange.End));
+									SetSelectionRange(new DateRange(caretDate, selectionRange.End));
 								}
 								else
 								{
-									a(new DateRange(caretDate, caretDate.AddMinutes(minuteInterval)));
+									SetSelectionRange(new DateRange(caretDate, caretDate.AddMinutes(minuteInterval)));
 								}
 							}
 							else
 							{
-								a(new DateRange(caretDate, caretDate.AddDays(1.0)));
+								SetSelectionRange(new DateRange(caretDate, caretDate.AddDays(1.0)));
 							}
 							HandleCaretKey(keyData);
 							w();
@@ -356,7 +356,7 @@ namespace Janus.Windows.Schedule
 		/// aev is compared with the full date and time, but aeu only with the date, so any time on
 		/// aeu's day passes.
 		/// </summary>
-		private bool a(TimeSpan offset)
+		private bool IsCaretMoveInRange(TimeSpan offset)
 		{
 			DateTime dateTime = caretDate.Add(offset);
 			if (dateTime < minDate || dateTime.Date > maxDate)
@@ -366,7 +366,7 @@ namespace Janus.Windows.Schedule
 			return true;
 		}
 
-		private AppointmentRenderer a(ScheduleAppointment appointment)
+		private AppointmentRenderer FindAppointmentItem(ScheduleAppointment appointment)
 		{
 			foreach (AppointmentRenderer item in dayItems)
 			{
@@ -393,7 +393,7 @@ namespace Janus.Windows.Schedule
 		/// own top, so the first column whose right edge lies past x wins. For example, X=50 and
 		/// W=100 becomes X=0 and W=150.
 		/// </summary>
-		private ScheduleAppointmentOwner c(int x, int y)
+		private ScheduleAppointmentOwner FindColumnOwnerAt(int x, int y)
 		{
 			if (!GroupsByOwner())
 			{
@@ -424,7 +424,7 @@ namespace Janus.Windows.Schedule
 		/// Returns the date alone inside acf, otherwise the date plus the row's time of day.
 		/// DateTime.MinValue means no hit, and any exception also yields MinValue.
 		/// </summary>
-		private DateTime a(System.Drawing.Point location)
+		private DateTime HitTestDate(System.Drawing.Point location)
 		{
 			System.Drawing.Rectangle empty = System.Drawing.Rectangle.Empty;
 			try
@@ -467,7 +467,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private DayColumn b(System.Drawing.Point location)
+		private DayColumn GetDayColumnAt(System.Drawing.Point location)
 		{
 			foreach (DayColumn item in dayColumns)
 			{
@@ -500,7 +500,7 @@ namespace Janus.Windows.Schedule
 		/// Discards the editor without copying its text back. If the appointment passed is agg, it
 		/// is also removed from Appointments.
 		/// </summary>
-		internal void b(ScheduleAppointment appointment)
+		internal void CancelAppointmentEditor(ScheduleAppointment appointment)
 		{
 			if (appointmentEditor != null)
 			{
@@ -518,7 +518,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void b(AppointmentRenderer item)
+		internal void CommitOtherEditor(AppointmentRenderer item)
 		{
 			if (pressedRenderer != null && pressedRenderer != item)
 			{
@@ -526,7 +526,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void a(AppointmentRenderer item, string text)
+		internal void OpenAppointmentEditor(AppointmentRenderer item, string text)
 		{
 			// If the text matches ignoring case, the appointment's own casing is used. The caret
 			// is placed at the end.
@@ -659,7 +659,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void c(ScheduleAppointment appointment)
+		internal void SelectWithModifierKeys(ScheduleAppointment appointment)
 		{
 			try
 			{
@@ -716,7 +716,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal bool a(ThemedArea area)
+		internal bool UsesVisualStyles(ThemedArea area)
 		{
 			if (AllowVisualStyles && (ThemedAreas & area) != 0)
 			{
@@ -750,15 +750,15 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private void a(DateTime start, DateTime end)
+		private void SetSelectionRange(DateTime start, DateTime end)
 		{
-			a(new DateRange(start, end));
+			SetSelectionRange(new DateRange(start, end));
 		}
 
 		/// <summary>
 		/// Unlike SelectedDays, this does not touch aca, call w() or invalidate.
 		/// </summary>
-		private void a(DateRange range)
+		private void SetSelectionRange(DateRange range)
 		{
 			if (selectionRange.Start != range.Start || selectionRange.End != range.End)
 			{
@@ -791,7 +791,7 @@ namespace Janus.Windows.Schedule
 				// aci and aco and calls an().
 				if (firstVisibleTime != value)
 				{
-					value = b(value);
+					value = ClampToVisibleHours(value);
 					firstVisibleTime = value;
 					timeRowScroll = null;
 					hourScrollPosition = -1;
@@ -812,7 +812,7 @@ namespace Janus.Windows.Schedule
 		/// 18 and yy 30, 19:00 becomes 17:30, while 18:45 passes unchanged because its whole hour
 		/// is not &gt; 18.
 		/// </summary>
-		private TimeSpan b(TimeSpan time)
+		private TimeSpan ClampToVisibleHours(TimeSpan time)
 		{
 			if ((int)time.TotalHours < DayStartHour)
 			{
@@ -852,7 +852,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private void b(DateTime date)
+		private void InvalidateDate(DateTime date)
 		{
 			foreach (DayColumn item in dayColumns)
 			{
@@ -863,7 +863,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal DayColumn c(DateTime date)
+		internal DayColumn FindDayColumn(DateTime date)
 		{
 			foreach (DayColumn item in dayColumns)
 			{
@@ -875,7 +875,7 @@ namespace Janus.Windows.Schedule
 			return null;
 		}
 
-		internal DayColumn a(DateTime date, ScheduleAppointmentOwner owner)
+		internal DayColumn FindDayColumn(DateTime date, ScheduleAppointmentOwner owner)
 		{
 			foreach (DayColumn item in dayColumns)
 			{
@@ -892,7 +892,7 @@ namespace Janus.Windows.Schedule
 		/// part. Start Mon 09:00 with End Wed 00:00 repaints Mon, Tue and Wed. The do/while always
 		/// runs at least once.
 		/// </summary>
-		private void A()
+		private void InvalidateSelectedDays()
 		{
 			if (GroupsByOwner())
 			{
@@ -904,7 +904,7 @@ namespace Janus.Windows.Schedule
 				DateTime dateTime = selectionRange.Start.Date;
 				do
 				{
-					b(dateTime);
+					InvalidateDate(dateTime);
 					dateTime = dateTime.AddDays(1.0);
 				}
 				while (dateTime <= selectionRange.End);
@@ -915,7 +915,7 @@ namespace Janus.Windows.Schedule
 		/// True once the point leaves a box twice DragSize, centred on acb. For example, acb.X 100
 		/// with a width of 4 gives 96 to 103.
 		/// </summary>
-		private bool d(int x, int y)
+		private bool HasLeftDragBox(int x, int y)
 		{
 			Size dragSize = SystemInformation.DragSize;
 			System.Drawing.Rectangle rectangle = new System.Drawing.Rectangle(mouseDownPoint.X - dragSize.Width, mouseDownPoint.Y - dragSize.Height, dragSize.Width * 2, dragSize.Height * 2);
@@ -948,7 +948,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		internal void a(Cursor cursor)
+		internal void SetPreviousCursor(Cursor cursor)
 		{
 			previousCursor = cursor;
 		}
@@ -972,43 +972,43 @@ namespace Janus.Windows.Schedule
 				{
 					if (item2.Bounds.Contains(e.X, e.Y))
 					{
-						d(item2.Appointment);
-						d(item2.date.Date);
+						SetHotAppointment(item2.Appointment);
+						SetHotDate(item2.date.Date);
 						item2.OnMouseUp(e);
 						base.OnMouseUp(e);
 						return;
 					}
 				}
 			}
-			if (D() != null)
+			if (GetHotItem() != null)
 			{
-				D().mouseDown = false;
+				GetHotItem().mouseDown = false;
 			}
 			base.OnMouseUp(e);
 		}
 
-		internal DateTime B()
+		internal DateTime GetHotDate()
 		{
 			return hotDate;
 		}
 
-		internal void d(DateTime date)
+		internal void SetHotDate(DateTime date)
 		{
 			hotDate = date;
 		}
 
-		internal ScheduleAppointment C()
+		internal ScheduleAppointment GetHotAppointment()
 		{
 			return hotAppointment;
 		}
 
-		internal void d(ScheduleAppointment appointment)
+		internal void SetHotAppointment(ScheduleAppointment appointment)
 		{
 			if (hotAppointment != appointment)
 			{
-				if (D() != null)
+				if (GetHotItem() != null)
 				{
-					D().OnMouseLeave(EventArgs.Empty);
+					GetHotItem().OnMouseLeave(EventArgs.Empty);
 				}
 				hotAppointment = appointment;
 			}
@@ -1018,7 +1018,7 @@ namespace Janus.Windows.Schedule
 		/// An appointment can have several items. The item whose kg.Date equals abx is preferred.
 		/// Otherwise the last match is returned, or null when aby is null.
 		/// </summary>
-		internal AppointmentRenderer D()
+		internal AppointmentRenderer GetHotItem()
 		{
 			if (hotAppointment == null)
 			{
@@ -1056,11 +1056,11 @@ namespace Janus.Windows.Schedule
 		protected override void OnMouseMove(MouseEventArgs e)
 		{
 			base.OnMouseMove(e);
-			if (e.Button == MouseButtons.Left && D() != null)
+			if (e.Button == MouseButtons.Left && GetHotItem() != null)
 			{
-				if (D().mouseDown)
+				if (GetHotItem().mouseDown)
 				{
-					D().OnMouseMove(e);
+					GetHotItem().OnMouseMove(e);
 					return;
 				}
 			}
@@ -1070,8 +1070,8 @@ namespace Janus.Windows.Schedule
 				{
 					if (item.Bounds.Contains(e.X, e.Y))
 					{
-						d(item.Appointment);
-						d(item.date.Date);
+						SetHotAppointment(item.Appointment);
+						SetHotDate(item.date.Date);
 						item.OnMouseMove(e);
 						return;
 					}
@@ -1083,15 +1083,15 @@ namespace Janus.Windows.Schedule
 				{
 					if (item2.Bounds.Contains(e.X, e.Y))
 					{
-						d(item2.Appointment);
-						d(item2.date.Date);
+						SetHotAppointment(item2.Appointment);
+						SetHotDate(item2.date.Date);
 						item2.OnMouseMove(e);
 						return;
 					}
 				}
 			}
-			d((ScheduleAppointment)null);
-			d(DateTime.MinValue);
+			SetHotAppointment((ScheduleAppointment)null);
+			SetHotDate(DateTime.MinValue);
 			if (dragStarted)
 			{
 				return;
@@ -1100,7 +1100,7 @@ namespace Janus.Windows.Schedule
 			if (e.Button == MouseButtons.Left && mouseDownPoint != System.Drawing.Point.Empty && mouseCaptured && selectedAppointments.Count == 0)
 			{
 				System.Drawing.Point position = Cursor.Position;
-				if (d(position.X, position.Y))
+				if (HasLeftDragBox(position.X, position.Y))
 				{
 					mouseCaptured = true;
 					bool allowDrop = AllowDrop;
@@ -1136,15 +1136,15 @@ namespace Janus.Windows.Schedule
 							if (empty.Contains(e.X, e.Y))
 							{
 								mouseCaptured = true;
-								a(Cursors.VSplit);
+								SetPreviousCursor(Cursors.VSplit);
 								return;
 							}
 						}
 					}
 				}
 				mouseCaptured = false;
-				a((Cursor)null);
-				if (HeaderAppearance == Appearance.PopUp && !a(ThemedArea.Headers))
+				SetPreviousCursor((Cursor)null);
+				if (HeaderAppearance == Appearance.PopUp && !UsesVisualStyles(ThemedArea.Headers))
 				{
 					HeaderItem header = this.GetHeaderFromPoint(point.X, point.Y);
 					SetHotHeader(header);
@@ -1158,7 +1158,7 @@ namespace Janus.Windows.Schedule
 						{
 							if (headerControl == null || !headerControl.Bounds.Contains(e.X, e.Y))
 							{
-								DateTime pointTime = a(point);
+								DateTime pointTime = HitTestDate(point);
 								if (pointTime > DateTime.MinValue)
 								{
 									dateTime = pointTime;
@@ -1171,7 +1171,7 @@ namespace Janus.Windows.Schedule
 						}
 						else
 						{
-							DayColumn column = b(point);
+							DayColumn column = GetDayColumnAt(point);
 							if (column == null || !column.HasHiddenAppointments())
 							{
 								return;
@@ -1193,19 +1193,19 @@ namespace Janus.Windows.Schedule
 							{
 								if (dateTime != selectionRange.Start)
 								{
-									A();
+									InvalidateSelectedDays();
 									DateTime rangeEnd = ((view != ScheduleView.DayView) ? selectionStart.AddDays(1.0) : selectionStart.AddMinutes(minuteInterval));
-									a(dateTime, rangeEnd);
-									A();
+									SetSelectionRange(dateTime, rangeEnd);
+									InvalidateSelectedDays();
 								}
 							}
 							else if (dateTime != selectionRange.Start || dateTime != selectionRange.End)
 							{
-								A();
+								InvalidateSelectedDays();
 								DateTime rangeStart = selectionStart;
 								DateTime rangeEnd = ((view != ScheduleView.DayView) ? dateTime.AddDays(1.0) : dateTime.AddMinutes(minuteInterval));
-								a(rangeStart, rangeEnd);
-								A();
+								SetSelectionRange(rangeStart, rangeEnd);
+								InvalidateSelectedDays();
 							}
 						}
 					}
@@ -1222,9 +1222,9 @@ namespace Janus.Windows.Schedule
 			if (!ClientRectangle.Contains(point))
 			{
 				base.OnMouseLeave(e);
-				d((ScheduleAppointment)null);
-				d(DateTime.MinValue);
-				a((Cursor)null);
+				SetHotAppointment((ScheduleAppointment)null);
+				SetHotDate(DateTime.MinValue);
+				SetPreviousCursor((Cursor)null);
 			}
 			SetHotHeader((HeaderItem)null);
 		}
@@ -1234,7 +1234,7 @@ namespace Janus.Windows.Schedule
 		/// day view, each call moves g by exactly one step whatever the size of delta: a negative
 		/// delta calls g(acm + 1), a positive one calls g(acm - 1).
 		/// </summary>
-		private void a(int delta)
+		private void HandleMouseWheel(int delta)
 		{
 			if (!Created || ClientRectangle.Width <= 0 || ClientRectangle.Height <= 0)
 			{
@@ -1273,7 +1273,7 @@ namespace Janus.Windows.Schedule
 				// gives 2, -120 gives -1, and anything below 120 gives 0. This message is never
 				// passed on to base.WndProc.
 				int delta = (short)(msg.WParam.ToInt64() >> 16) / 120;
-				a(delta);
+				HandleMouseWheel(delta);
 			}
 			else
 			{
@@ -1281,7 +1281,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 
-		private void a(System.Drawing.Rectangle bounds, bool activate)
+		private void DropOwnerList(System.Drawing.Rectangle bounds, bool activate)
 		{
 			dialogKeysMode = true;
 			ownerDropDown.SelectedOwner = CurrentOwner;
@@ -1323,7 +1323,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (GetAppointmentEditor() != null)
 			{
-				b(GetAppointmentEditor().solteza_Appointment);
+				CancelAppointmentEditor(GetAppointmentEditor().solteza_Appointment);
 			}
 		}
 
@@ -1340,7 +1340,7 @@ namespace Janus.Windows.Schedule
 				currentAppointment = appointment;
 				currentAppointment.Selected = true;
 				EnsureVisible(appointment);
-				AppointmentRenderer renderer = a(appointment);
+				AppointmentRenderer renderer = FindAppointmentItem(appointment);
 				if (renderer == null)
 				{
 					if (view == ScheduleView.DayView)
@@ -1355,11 +1355,11 @@ namespace Janus.Windows.Schedule
 					{
 						NotifyAppointmentsChanged();
 					}
-					renderer = a(appointment);
+					renderer = FindAppointmentItem(appointment);
 				}
 				if (renderer != null)
 				{
-					a(renderer, currentAppointment.Text);
+					OpenAppointmentEditor(renderer, currentAppointment.Text);
 				}
 			}
 		}
