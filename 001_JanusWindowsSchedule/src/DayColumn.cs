@@ -37,7 +37,7 @@ namespace Janus.Windows.Schedule
 			get { return this.solteza_vBounds; }
 			set { this.solteza_vBounds = value; }
 		}
-		internal Rectangle rz { get { return this.solteza_vBounds; } }
+		internal Rectangle ColumnBounds { get { return this.solteza_vBounds; } }
 		internal Rectangle canvas { get { return this.solteza_vBounds; } }
 		internal Rectangle CellBounds
 		{

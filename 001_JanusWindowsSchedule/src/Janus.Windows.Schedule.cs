@@ -1107,9 +1107,9 @@ namespace Janus.Windows.Schedule
 		/// <param name="overwriteFields">Indicates if the the fields in the given stream modify the fields in the Schedule or not</param>
         public void LoadAppointments(Stream stream,bool overwriteFields)
         {
-			// adh stays false for the whole load and becomes true only after AppointmentsLoaded
+			// raiseAppointmentAdded stays false for the whole load and becomes true only after AppointmentsLoaded
 			// has been raised.
-			adh = false;
+			raiseAppointmentAdded = false;
             serializeFields = overwriteFields;
 			// The data source is detached before the stream is read.
 			this.DataSource = null;
@@ -1135,8 +1135,8 @@ namespace Janus.Windows.Schedule
 			appointmentsLayoutDirty = true;
             this.Invalidate();
             OnAppointmentsLoaded(EventArgs.Empty);
-			adh = true;
-            // RestoreBehavior runs last, after adh is back to true.
+			raiseAppointmentAdded = true;
+            // RestoreBehavior runs last, after raiseAppointmentAdded is back to true.
             RestoreBehavior(true);
 
         }

@@ -276,9 +276,9 @@ namespace Janus.Windows.Schedule
 		{
 			this.appointments.DetachAll();
 			// The appointments put back here are the schedule's own (read from its data source or filtered
-			// again), not added to it: adh is false meanwhile, so AppointmentAdded is not raised for them.
-			bool added = adh;
-			adh = false;
+			// again), not added to it: raiseAppointmentAdded is false meanwhile, so AppointmentAdded is not raised for them.
+			bool added = raiseAppointmentAdded;
+			raiseAppointmentAdded = false;
 			
 			foreach (ScheduleAppointment app in this.allAppointments)
 			{
@@ -305,7 +305,7 @@ namespace Janus.Windows.Schedule
 					}
 				}
 			}
-			adh = added;
+			raiseAppointmentAdded = added;
 
 			this.ResolveRecurringExceptions();
 
@@ -443,7 +443,7 @@ namespace Janus.Windows.Schedule
 			// When the item would not fit above the area's bottom edge, the area is marked instead
 			// and null is returned. The cache position is not advanced, so the slot is reused by
 			// the next call.
-			if (y + rowHeight > ar.rz.Bottom - 1)
+			if (y + rowHeight > ar.ColumnBounds.Bottom - 1)
 			{
 				try
 				{
@@ -517,7 +517,7 @@ namespace Janus.Windows.Schedule
 				appDrawingArea.RowsPerHour = 60 / (int)interval;
 				appDrawingArea.date = temp;
 	
-				appDrawingArea.Width = ar.rz.Width;
+				appDrawingArea.Width = ar.ColumnBounds.Width;
 				appDrawingArea.rowHeight = rowHeight;
 				appDrawingArea.layoutOffset = y;
 				appDrawingArea.HasLeftBound = true; 
@@ -585,7 +585,7 @@ namespace Janus.Windows.Schedule
 
 					appDrawingArea.RowsPerHour = 60 / (int)interval;
 					appDrawingArea.date = dateOV;
-					appDrawingArea.Width = ar.rz.Width;
+					appDrawingArea.Width = ar.ColumnBounds.Width;
 					appDrawingArea.rowHeight = rowHeight;
 					appDrawingArea.HasLeftBound = true; 
 					appDrawingArea.HasRightBound = true;

@@ -657,9 +657,9 @@ namespace Janus.Windows.Schedule
 			point = this.headerControl.PointToClient(point);
 			if (!this.GroupsByOwner())
 			{
-				foreach (DayColumn sda in this.headerControl.tq)
+				foreach (DayColumn sda in this.headerControl.HeaderColumns)
 				{
-					if (sda.rz.Contains(point))
+					if (sda.ColumnBounds.Contains(point))
 					{
 						if (this.dragType == DragType.ResizeRight)
 						{
@@ -703,9 +703,9 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				foreach (DayColumn dsa in this.headerControl.tq)
+				foreach (DayColumn dsa in this.headerControl.HeaderColumns)
 				{
-					if (dsa.rz.Contains(point))
+					if (dsa.ColumnBounds.Contains(point))
 					{
 						// The owner is looked up at the cursor's x just below zo, so it does not
 						// depend on the cursor's y.
@@ -761,7 +761,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (DayColumn sda in this.dayColumns)
 			{
-				if (sda.rz.Contains(point) && sda.HasHiddenAppointments())
+				if (sda.ColumnBounds.Contains(point) && sda.HasHiddenAppointments())
 				{
 					return sda.GetDate().Date;
 				}

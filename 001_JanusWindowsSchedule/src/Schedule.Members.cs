@@ -236,7 +236,7 @@ namespace Janus.Windows.Schedule
 
 		private DayViewHeaderArea dayViewHeaders = new DayViewHeaderArea();
 		// Cleared while appointments are loaded from a stream or the data source.
-		private bool adh = true;
+		private bool raiseAppointmentAdded = true;
 		// Cleared while the Schedule writes its appointments to a stream.
 		private bool adj = true;
 

@@ -404,15 +404,15 @@ namespace Janus.Windows.Schedule
 			{
 				if (view == ScheduleView.DayView)
 				{
-					empty = item.rz;
+					empty = item.ColumnBounds;
 					empty.Width += empty.Left;
 					empty.X = 0;
-					if (empty.Contains(x, item.rz.Top))
+					if (empty.Contains(x, item.ColumnBounds.Top))
 					{
 						return item.GetOwner();
 					}
 				}
-				else if (item.rz.Contains(x, y))
+				else if (item.ColumnBounds.Contains(x, y))
 				{
 					return item.GetOwner();
 				}
@@ -433,14 +433,14 @@ namespace Janus.Windows.Schedule
 				{
 					if (view == ScheduleView.DayView)
 					{
-						empty = item.rz;
+						empty = item.ColumnBounds;
 						empty.Width += empty.Left;
 						empty.X = 0;
-						if (headerControl.Bounds.Contains(location) && empty.Contains(location.X, item.rz.Top))
+						if (headerControl.Bounds.Contains(location) && empty.Contains(location.X, item.ColumnBounds.Top))
 						{
 							return item.Appointment.Date;
 						}
-						if (empty.Contains(location.X, item.rz.Top))
+						if (empty.Contains(location.X, item.ColumnBounds.Top))
 						{
 							foreach (HeaderItem item2 in item.Appointment)
 							{
@@ -454,7 +454,7 @@ namespace Janus.Windows.Schedule
 							}
 						}
 					}
-					else if (item.rz.Contains(location.X, location.Y))
+					else if (item.ColumnBounds.Contains(location.X, location.Y))
 					{
 						return item.Appointment.Date;
 					}
@@ -471,7 +471,7 @@ namespace Janus.Windows.Schedule
 		{
 			foreach (DayColumn item in dayColumns)
 			{
-				if (item.rz.Contains(location.X, location.Y))
+				if (item.ColumnBounds.Contains(location.X, location.Y))
 				{
 					return item;
 				}
@@ -858,7 +858,7 @@ namespace Janus.Windows.Schedule
 			{
 				if (item.GetDate() == date)
 				{
-					Invalidate(item.rz);
+					Invalidate(item.ColumnBounds);
 				}
 			}
 		}
@@ -1132,7 +1132,7 @@ namespace Janus.Windows.Schedule
 						{
 							// The splitter hot zone is the 5 px strip to the left of each column,
 							// from zo down for the column's height.
-							empty = new System.Drawing.Rectangle(item3.rz.X - 5, headerHeight, 5, item3.rz.Height);
+							empty = new System.Drawing.Rectangle(item3.ColumnBounds.X - 5, headerHeight, 5, item3.ColumnBounds.Height);
 							if (empty.Contains(e.X, e.Y))
 							{
 								mouseCaptured = true;

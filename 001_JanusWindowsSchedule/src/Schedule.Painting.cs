@@ -1389,8 +1389,8 @@ namespace Janus.Windows.Schedule
 			}
 
 			AppointmentEventArgs e = new AppointmentEventArgs(sa);
-			// Appointments loaded or put back (adh false) keep their reminders but are not announced as added.
-			if (adh) OnAppointmentAdded(e);
+			// Appointments loaded or put back (raiseAppointmentAdded false) keep their reminders but are not announced as added.
+			if (raiseAppointmentAdded) OnAppointmentAdded(e);
 		}
 
 		/// <summary>

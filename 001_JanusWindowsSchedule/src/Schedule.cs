@@ -176,7 +176,7 @@ namespace Janus.Windows.Schedule
 		private AlphaMode m_AlphaMode = AlphaMode.Opaque;
 		private TriState gradientHughLight = TriState.Empty;
 		internal bool AllowVisualStyles = true;
-		private bool ade;
+		private bool restoringLayout;
 		internal bool calendarSelection;
 		internal bool setFocusInOtherControl;
 		internal bool saveRangeInCalendar;

@@ -519,7 +519,7 @@ namespace Janus.Windows.Schedule
             get
             {
                 if (m_owner != null)
-                    return m_owner.amm;
+                    return m_owner.schedule;
                 return null;
             }
         }
@@ -539,7 +539,7 @@ namespace Janus.Windows.Schedule
         internal void Invalidate()
         {
             if (m_owner != null)
-                m_owner.amm.Invalidate();
+                m_owner.schedule.Invalidate();
         }
 
         #region IJanusFormatCondition Members

@@ -16,7 +16,7 @@ namespace Janus.Windows.Schedule
 		/// Owning control; every change to the collection ends by invalidating it, so this must be
 		/// set before any Add, Remove or Clear runs.
 		/// </summary>
-		internal Schedule amm = null;
+		internal Schedule schedule = null;
 
         #region IJanusXmlLayoutsSupport Members
 
@@ -81,12 +81,12 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public Schedule Schedule
         {
-            get { return this.amm; }
+            get { return this.schedule; }
         }
 
         internal ScheduleFormatConditionCollection(Schedule schedule)
         {
-            this.amm = schedule;
+            this.schedule = schedule;
         }
         #endregion
 

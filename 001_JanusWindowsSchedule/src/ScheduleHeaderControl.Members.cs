@@ -17,7 +17,7 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>The day areas of the strip, one per shown date.</summary>
 		internal DayColumnCollection DayItems { get { return this.headerPainter; } }
-		internal DayColumnCollection tq { get { return this.headerPainter; } }
+		internal DayColumnCollection HeaderColumns { get { return this.headerPainter; } }
 		internal DayColumnCollection MonthAreas { get { return this.headerPainter; } }
 
 		/// <summary>Set when the headers have to be laid out again.</summary>

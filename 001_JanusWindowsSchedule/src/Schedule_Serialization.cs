@@ -65,12 +65,12 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// The ade flag stays raised for the whole restore and is cleared only after the working
+		/// The restoringLayout flag stays raised for the whole restore and is cleared only after the working
 		/// hours schema has been read.
 		/// </summary>
 		internal void Layout(JanusLayoutReader reader, PersistenceMode mode)
 		{
-			ade = true;
+			restoringLayout = true;
 			
 			PersistenceMode currentPersistenceMode = mode;
 			this.StartTimeMember = (string)JanusLayoutReader.GetPropertyValue(reader, "StartTimeMember", typeof(string), string.Empty);
@@ -223,7 +223,7 @@ namespace Janus.Windows.Schedule
 				applyToEverything.DeserializeObject(this.workingHoursSchema);
 			}
 			
-			ade = false;
+			restoringLayout = false;
 		}
 
 		void WriteFields(JanusLayoutWriter writer)
