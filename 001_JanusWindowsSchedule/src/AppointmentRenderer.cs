@@ -938,7 +938,7 @@ namespace Janus.Windows.Schedule
 		// TRUE if Icons are present; image imagelist or image at owner - other wise FALSE.
 		internal bool HasIcons(int iIndex1, int iIndex2, int iIndex3, int iIndex4)
 		{
-			// When the schedule flag agf is set, the appointment clicked last shows no icons.
+			// When the schedule flag editing is set, the appointment clicked last shows no icons.
 			if(this.schedule.editing)
 			{
 				if(this.schedule.GetAppointmentEditor() != null)
@@ -1730,7 +1730,7 @@ namespace Janus.Windows.Schedule
 
 
 			// Point.Empty means no press is pending. Once the cursor leaves the dead zone, a drag
-			// starts, and abd is true during that call so that OnDragOver can set the effect. The
+			// starts, and dragStarted is true during that call so that OnDragOver can set the effect. The
 			// press is then cleared, so one press starts at most one drag.
 			if(mouseArgs.Button == MouseButtons.Left && this.mouseDownPosition != Point.Empty){
 				Point cursorPosition = Cursor.Position;
@@ -2030,8 +2030,8 @@ namespace Janus.Windows.Schedule
 			}
 			if (this.schedule != null && this.appointment != null)
 			{
-				// Passes this renderer to the schedule's a method together with the appointment's
-				// ajm value.
+				// Passes this renderer to the schedule's OpenAppointmentEditor method together with the appointment's
+				// text value.
 				this.schedule.OpenAppointmentEditor(this, this.appointment.text);
 			}
 		}

@@ -175,23 +175,23 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal bool WhenAddingNewAppointment(ScheduleAppointment appointment)
 		{
-			// Event subscription happens only when zc does not already contain the appointment. It
+			// Event subscription happens only when allAppointments does not already contain the appointment. It
 			// runs before the early return, so an appointment is subscribed even when
 			// AddingAppointment is not raised.
 			if(!this.allAppointments.Contains(appointment))
 			this.SubscribeAppointmentEvents(appointment);
             
-			// When abd is true or abi is false, the add is accepted without raising
-			// AddingAppointment, and agl is left untouched for the next raised add.
+			// When dragStarted is true or fireAddingEvents is false, the add is accepted without raising
+			// AddingAppointment, and addAction is left untouched for the next raised add.
 			if(this.dragStarted || !this.fireAddingEvents)
 			return true;
 			
-			// The arguments capture agl before it is reset, so handlers see the action for this
+			// The arguments capture addAction before it is reset, so handlers see the action for this
 			// add.
 			AddAppointmentEventArgs addArgs = new AddAppointmentEventArgs(appointment,this.addAction);
 
-            // agl is reset before the event is raised, so a later add reports AddAction.Code
-            // unless agl is set again. This holds even when a handler cancels or throws.
+            // addAction is reset before the event is raised, so a later add reports AddAction.Code
+            // unless addAction is set again. This holds even when a handler cancels or throws.
             this.addAction = AddAction.Code;
 
 			this.OnAddingAppointment(addArgs);
@@ -382,7 +382,7 @@ namespace Janus.Windows.Schedule
 	
 		internal void OnHiddenAppointmentClick(System.DateTime time)
 		{
-			// The arguments carry zj along with the clicked time.
+			// The arguments carry view along with the clicked time.
 			HiddenAppointmentsEventArgs haa = new HiddenAppointmentsEventArgs(time,this.view);
 			this.OnHiddenAppointmentClick(haa);
 		}
@@ -577,7 +577,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// Uses the same abd/abi bypass as WhenAddingNewAppointment. Recurrent appointments are
+		/// Uses the same dragStarted/fireAddingEvents bypass as WhenAddingNewAppointment. Recurrent appointments are
 		/// always allowed here, and RemovingAppointment is raised only for non-recurrent ones.
 		/// </summary>
 		internal bool CanRemoveAppointment(ScheduleAppointment appointment)
@@ -969,7 +969,7 @@ namespace Janus.Windows.Schedule
 
 		protected override void OnBindingContextChanged(EventArgs e)
 		{
-			// Data bindings are reapplied from acz and ada before the base call raises
+			// Data bindings are reapplied from dataSource and dataMember before the base call raises
 			// BindingContextChanged, so handlers of that event see bindings made against the new
 			// context.
 			this.SetDataConnection(this.dataSource, this.dataMember,false);
@@ -996,9 +996,9 @@ namespace Janus.Windows.Schedule
         }
 
         /// <summary>
-        /// Writes one value per field in adc. Each key is a fixed prefix followed by the field's
-        /// position in adc, so the third field gets suffix 2. WhenAppointmentLoaded rebuilds the
-        /// same keys from positions, so adc must have the same fields in the same order when the
+        /// Writes one value per field in fields. Each key is a fixed prefix followed by the field's
+        /// position in fields, so the third field gets suffix 2. WhenAppointmentLoaded rebuilds the
+        /// same keys from positions, so fields must have the same fields in the same order when the
         /// stream is loaded.
         /// </summary>
         internal void WhenAddingAppointment(JanusLayoutWriter writer, ScheduleAppointment appointment)
@@ -1015,8 +1015,8 @@ namespace Janus.Windows.Schedule
             }
         }
         /// <summary>
-        /// Writes the loaded appointment's values into the item at sa.index in adk.List, then adds
-        /// the appointment to zb. adk must be set, and sa.index must be a valid index into its
+        /// Writes the loaded appointment's values into the item at sa.index in listManager.List, then adds
+        /// the appointment to appointments. listManager must be set, and sa.index must be a valid index into its
         /// list.
         /// </summary>
         internal void WhenAppointmentLoaded(ScheduleAppointment sa, JanusLayoutReader reader)
@@ -1048,7 +1048,7 @@ namespace Janus.Windows.Schedule
             if (row is IEditableObject)
                 ((IEditableObject)row).EndEdit();
             // With a filter condition applied, only appointments the filter accepts are added to
-            // zb. forceSchedule is set while Filter runs only when the appointment has no
+            // appointments. forceSchedule is set while Filter runs only when the appointment has no
             // Schedule, and it is cleared after the add.
             if (this.FilterConditionApplied != null)
             {
@@ -1074,7 +1074,7 @@ namespace Janus.Windows.Schedule
         /// </summary>
         public void RetrieveFields()
         {
-            // Does nothing when adk is null or while updating. Otherwise adc is cleared first, so
+            // Does nothing when listManager is null or while updating. Otherwise fields is cleared first, so
             // any existing fields are replaced by one field per item property, in descriptor
             // order. That order then decides the keys used by SaveAppointments.
             if (this.listManager != null && !IsUpdating())
@@ -1129,7 +1129,7 @@ namespace Janus.Windows.Schedule
             if (sched != null)
                 sched.DeserializeObject(this);
                         
-			// afw and zn are set before the repaint and before AppointmentsLoaded, so handlers
+			// layoutDirty and appointmentsLayoutDirty are set before the repaint and before AppointmentsLoaded, so handlers
 			// already see them set.
 			layoutDirty = true;
 			appointmentsLayoutDirty = true;

@@ -197,7 +197,7 @@ namespace Janus.Windows.Schedule
     {
       if (this.snoozed)
         return this.snoozedDateTime;
-      // An unsnoozed reminder fires reminderInterval before akd; for example a 15 minute lead on a
+      // An unsnoozed reminder fires reminderInterval before startTime; for example a 15 minute lead on a
       // 9:00 value gives 8:45.
       return this.appointment.startTime - this.reminderInterval;
     }
@@ -205,7 +205,7 @@ namespace Janus.Windows.Schedule
     /// <summary>
     /// When a reminder that would already have fired is turned off on a recurring appointment, the
     /// time is passed to the recurrence pattern and the change is reported as not spanning the
-    /// whole series. It does this only when that time is not before the pattern's a() value.
+    /// whole series. It does this only when that time is not before the pattern's ModifiedDate value.
     /// </summary>
     private bool ApplyToRecurrence()
     {

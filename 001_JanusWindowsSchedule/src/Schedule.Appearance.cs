@@ -11,7 +11,7 @@ namespace Janus.Windows.Schedule
     public partial class Schedule : ScrollableBase,IJanusControl
     {        
         /// <summary>
-        /// This returns true only when the all-day area had to grow and acf exists, in which case
+        /// This returns true only when the all-day area had to grow and headerControl exists, in which case
         /// the layout was already redone with g.
         /// </summary>
         private bool ArrangeAppointments(Graphics g)
@@ -27,7 +27,7 @@ namespace Janus.Windows.Schedule
            	app.UpdateHitTest();           			           	
            }
            
-           // With the all-day area hidden, zt is left empty and nothing is arranged.
+           // With the all-day area hidden, allDayAppointments is left empty and nothing is arranged.
            if(!ShowAllDayArea)
            {
            	if(allDayAppointments == null)
@@ -43,10 +43,10 @@ namespace Janus.Windows.Schedule
            if(appointmentsLayoutDirty)
            {           	
            	// The range runs from the start of the first item to the start of the last item in
-           	// acj.
+           	// dayColumns.
            	DateRange range = new DateRange(dayColumns[0].GetDate(), dayColumns[dayColumns.Count - 1].GetDate());
            	// For a control that is not resource-aware but has CurrentOwner set, the lookup also
-           	// passes afi.
+           	// passes selectedOwner.
            	if(!IsResourceAware && CurrentOwner != null)
            		allDayAppointments = appointments.GetAppointments(range, false, selectedOwner);
            	else
@@ -67,7 +67,7 @@ namespace Janus.Windows.Schedule
 	           	if(eapp != null)
 	           	{
 	           		Arrange(eapp);
-	           		// Appointments whose left edge lies before ach or past the client area are
+	           		// Appointments whose left edge lies before dayAreaLeft or past the client area are
 	           		// hidden.
 	           		if(eapp.Bounds.Left < dayAreaLeft || eapp.Bounds.Left > ClientRectangle.Right)
            				eapp.Bounds = Rectangle.Empty;
@@ -79,7 +79,7 @@ namespace Janus.Windows.Schedule
            }
            AssignAppointmentRows();
            monthItemIndex = 0;
-           // The 2 pixels add a margin below the all-day rows. zo only grows here and never
+           // The 2 pixels add a margin below the all-day rows. headerHeight only grows here and never
            // shrinks.
            int auxArea = AreaForAllDayAppointments + 2;
            if(headerHeight < auxArea)
@@ -298,7 +298,7 @@ namespace Janus.Windows.Schedule
                 if (value != this.backgroundImageDrawMode)
                 {
                     this.backgroundImageDrawMode = value;
-                    // Only the aac region is repainted.
+                    // Only the ClientRectangle region is repainted.
                     this.Invalidate(ClientRectangle);                 
                 }        	    
             }
@@ -326,8 +326,8 @@ namespace Janus.Windows.Schedule
 		private void SetDate(DateTime d)
         {
         	// Near the end of the allowed range the week is not built here; Date is moved back
-        	// instead. With a span longer than 7 days it moves to seven days before EndDay(aeu),
-        	// otherwise to FirstDay(aev).
+        	// instead. With a span longer than 7 days it moves to seven days before EndDay(maxDate),
+        	// otherwise to FirstDay(minDate).
         	if(d.AddDays(7) > EndDay(maxDate))
         	{
         		if((EndDay(maxDate)).Subtract(FirstDay(minDate)).TotalDays > 7)
@@ -362,7 +362,7 @@ namespace Janus.Windows.Schedule
             {
                 diff = 7 - (firstDay - val);
             }
-            // The time of day is dropped, so zf holds midnight values that match
+            // The time of day is dropped, so dates holds midnight values that match
             // Contains(date.Date) elsewhere.
             d = d.Date.AddDays(-diff);
             
@@ -370,7 +370,7 @@ namespace Janus.Windows.Schedule
             dates.Clear();
             for(;d < end;d = d.AddDays(1))
             {                
-                // Only days in WorkWeek are kept, so zf can have gaps and can hold fewer than
+                // Only days in WorkWeek are kept, so dates can have gaps and can hold fewer than
                 // seven days. The Contains check prevents duplicates.
                 if ((ToWorkWeekFlag(d.DayOfWeek) & WorkWeek) == 0
                     || dates.Contains(d.Date))
@@ -395,7 +395,7 @@ namespace Janus.Windows.Schedule
         
 		public bool IsValidRange()
 		{
-			// zf must hold at least one date. This returns true only for consecutive days, such as
+			// dates must hold at least one date. This returns true only for consecutive days, such as
 			// Monday to Friday; Monday and Wednesday alone return false.
 			DateTime d = this.dates[0];
 			for(int i = 1;i<this.dates.Count;i++)
@@ -500,7 +500,7 @@ namespace Janus.Windows.Schedule
 	                if (value == ScheduleDayOfWeek.None)
 	                    throw new ArgumentException();
 	                this.workWeek = value;
-	                // When zi is set, the displayed dates are rebuilt from ze and marked for
+	                // When datesChanged is set, the displayed dates are rebuilt from currentDate and marked for
 	                // re-arranging.
 	                if(datesChanged)
 	                {
@@ -550,7 +550,7 @@ namespace Janus.Windows.Schedule
                if(this.firstDayOfWeek != value)
                {
                	firstDayOfWeek = value;
-               	// Both aai and aah take the new value.
+               	// Both firstDayOfWeek and actualFirstDayOfWeek take the new value.
                	actualFirstDayOfWeek = value;
                 UpdateLayout();
                }
@@ -724,7 +724,7 @@ namespace Janus.Windows.Schedule
                 if(this.dayNavigationButtons != value)
                 {
                 	dayNavigationButtons = value;
-	                // The setting is stored even before acf exists.
+	                // The setting is stored even before headerControl exists.
 	                if(headerControl != null)
 	                    headerControl.SetNavigationStyle(value);
                 }
@@ -745,7 +745,7 @@ namespace Janus.Windows.Schedule
                 {
                     this.showAllDayArea = value;
                 	
-                    // zo is reset so UpdateFonts recomputes the header height for the new setting.
+                    // headerHeight is reset so UpdateFonts recomputes the header height for the new setting.
                     headerHeight = 0;
 
                     if(view == ScheduleView.DayView)
@@ -825,7 +825,7 @@ namespace Janus.Windows.Schedule
 		            
 		            DateTime app = selectionRange.Start;
 		            
-		            // SetTimeInterval is called again only when abu spans exactly one yy-minute
+		            // SetTimeInterval is called again only when selectionRange spans exactly one minuteInterval-minute
 		            // slot starting at the new work start time.
 		            if(app.TimeOfDay == workingHourStart)
 		            {
@@ -917,9 +917,9 @@ namespace Janus.Windows.Schedule
             if(this.view == ScheduleView.DayView)
             {
                 int visibleGroupsCount = (int)this.interval * (this.DayEndHour - this.DayStartHour);
-                // zo is only computed while it is 0; the ShowAllDayArea setter resets it to 0.
+                // headerHeight is only computed while it is 0; the ShowAllDayArea setter resets it to 0.
                 // Without the all-day area it is one row; with it, it is two rows plus 2.
-                // Resource-aware display with agn adds one more row.
+                // Resource-aware display with showOwnersHeader adds one more row.
                 if(this.headerHeight == 0)
                 {
                     if(!this.showAllDayArea)
@@ -936,8 +936,8 @@ namespace Janus.Windows.Schedule
                     }                    
                 }
 
-                // Rows are stretched to fill the client height below zo. For example, with aar 21,
-                // afx 2 and a 24-hour range there are 48 groups, so 1200 free pixels give an aar
+                // Rows are stretched to fill the client height below headerHeight. For example, with rowHeight 21,
+                // interval 2 and a 24-hour range there are 48 groups, so 1200 free pixels give a rowHeight
                 // of 1200 / 48 = 25.
                 if ((this.rowHeight * visibleGroupsCount) < ClientRectangle.Height - headerHeight)
                     this.rowHeight = (ClientRectangle.Height - headerHeight)/visibleGroupsCount;
@@ -959,15 +959,15 @@ namespace Janus.Windows.Schedule
             
             if(view == ScheduleView.DayView)
             {
-                // This is the row index from the visible start hour in yy-minute slots. For
-                // example, at 10:30 with a start hour of 8 and yy 30, (630 - 480) / 30 = 5.
+                // This is the row index from the visible start hour in minuteInterval-minute slots. For
+                // example, at 10:30 with a start hour of 8 and minuteInterval 30, (630 - 480) / 30 = 5.
                 int hour = ((int)date.TimeOfDay.TotalMinutes - this.dayStartHour * 60)/minuteInterval;
                 int vcount = (ClientRectangle.Height - headerHeight)/rowHeight;
                 if(timeRowScroll != null)
                 {
                     int last = timeRowScroll.Value + vcount;
                     // The control scrolls only when that row lies outside the visible rows
-                    // aci.Value to aci.Value + vcount - 1. Without aci, the row is stored in aco.
+                    // timeRowScroll.Value to timeRowScroll.Value + vcount - 1. Without timeRowScroll, the row is stored in hourScrollPosition.
                     if(hour < timeRowScroll.Value || hour >= last)
                         verticalScroll.Value = hour; 
                 }
@@ -982,8 +982,8 @@ namespace Janus.Windows.Schedule
                     else
                         element = GetAppointmentElementForSeconds(date);    
 
-                    // The control scrolls horizontally only when the element lies outside the agx
-                    // columns starting at acq.
+                    // The control scrolls horizontally only when the element lies outside the firstColumn
+                    // columns starting at firstColumn.
                     if(element != null && (element.GetIndex() < firstColumn || element.GetIndex() > firstColumn + firstColumn - 1))
                     {                        
                         horizontalScroll.Value = element.GetIndex();
@@ -1009,7 +1009,7 @@ namespace Janus.Windows.Schedule
 
         public void EnsureVisible(System.DateTime date)
         {
-            // With agx above 0, this delegates to the owner overload using afi.
+            // With firstColumn above 0, this delegates to the owner overload using selectedOwner.
             if(firstColumn > 0)
             {
                 EnsureVisible(date, selectedOwner);
@@ -1121,8 +1121,8 @@ namespace Janus.Windows.Schedule
                 }
                 if(this.dragMoved)
                 {
-                    // abi is false while the appointments are removed from zb and zc, and true
-                    // again while they are re-added to zb only.
+                    // fireAddingEvents is false while the appointments are removed from appointments and allAppointments, and true
+                    // again while they are re-added to appointments only.
                     fireAddingEvents = false;
                     foreach(ScheduleAppointment app in this.draggedAppointments)
                     {
@@ -1162,7 +1162,7 @@ namespace Janus.Windows.Schedule
                 }                
                 // The selection is first shifted back by the drag distance, which restores each
                 // appointment to its pre-drag time with its duration kept. MoveSelected then
-                // applies the move once. For example, with aax at 9:00 and a drop at 11:00, durat
+                // applies the move once. For example, with dragStartTime at 9:00 and a drop at 11:00, durat
                 // is -2h here and +2h at MoveSelected.
                 if (draggedAppointment.StartTime != dragStartTime)
                 {
@@ -1185,7 +1185,7 @@ namespace Janus.Windows.Schedule
                         } 
                     }
 
-                    // This is the opposite offset to the one above (st - aax), so the net move
+                    // This is the opposite offset to the one above (st - dragStartTime), so the net move
                     // equals the drag distance.
                     durat = st.Subtract(this.dragStartTime);
 
@@ -1214,7 +1214,7 @@ namespace Janus.Windows.Schedule
                         if(!args.Cancel)
                         {
                             // The owner is only changed on appointments bound to a data row, and
-                            // is only written back when abh contains the new owner.
+                            // is only written back when dropTarget contains the new owner.
                             if(app.DataRow != null)
                             {
                                 // Restored first, so that setting Owner is a change that reaches the data.
@@ -1240,7 +1240,7 @@ namespace Janus.Windows.Schedule
                               
         internal bool HasDataSource(AppointmentChange type)
         {
-            // This returns false when adk is null or the change kind is not listed; otherwise it
+            // This returns false when listManager is null or the change kind is not listed; otherwise it
             // reports whether the member for that kind is set.
             if(listManager != null)
             {

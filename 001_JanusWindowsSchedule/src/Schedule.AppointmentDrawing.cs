@@ -45,7 +45,7 @@ namespace Janus.Windows.Schedule
 				return;
 			}
 
-			// Any failure below detaches the data source and resets aat before the error is
+			// Any failure below detaches the data source and resets dataBinding before the error is
 			// rethrown.
 			try
 			{
@@ -269,7 +269,7 @@ namespace Janus.Windows.Schedule
 		}
 	   
 		/// <summary>
-		/// Rebuilds zb from zc, skipping recurrence exceptions and applying FilterConditionApplied
+		/// Rebuilds appointments from allAppointments, skipping recurrence exceptions and applying FilterConditionApplied
 		/// when one is set. Recurring exceptions are resolved only after this list is complete.
 		/// </summary>
 		internal void ResolveResolution()
@@ -323,8 +323,8 @@ namespace Janus.Windows.Schedule
 		{ 
 			dayEntries._Clear();
 			DayAppointments eachOwner;
-			// Group mode makes one switch per owner per date. With no dates in zf, the single date
-			// ze is used.
+			// Group mode makes one switch per owner per date. With no dates in dates, the single date
+			// currentDate is used.
 			if (this.IsGroupByMode())
 			{
 				foreach (ScheduleAppointmentOwner owner in this.visibleOwners)
@@ -429,7 +429,7 @@ namespace Janus.Windows.Schedule
 		{
 			bool create = false;
 
-			// Items are cached in aeo and reused across paints. The position counter picks the
+			// Items are cached in dayItems and reused across paints. The position counter picks the
 			// slot, and a new item is created only past the end of the cache.
 			if (this.getDayAppArrayPos() >= dayItems.Count)
 				create = true;
@@ -455,7 +455,7 @@ namespace Janus.Windows.Schedule
 						temp = ar.GetDate().AddDays(1);
 
 						// Walks forward one day at a time while the appointment still runs,
-						// marking each following area until the last index of acj. For example, an
+						// marking each following area until the last index of dayColumns. For example, an
 						// area dated D and an appointment ending at midnight of D+3 marks this
 						// area and the next two.
 						while (temp < app.EndTime)
@@ -557,8 +557,8 @@ namespace Janus.Windows.Schedule
                     AppointmentRenderer appDrawingArea = new AppointmentRenderer(app, rowHeight, (int)interval, false, view, dateOV, this);
                     appDrawingArea.TextFont = DayFont;
                     appDrawingArea.InHeader = false;
-                    // Offsets are in minutes, computed as slot times yy. For example, locStart 4
-                    // and yy 15 give 01:00.
+                    // Offsets are in minutes, computed as slot times minuteInterval. For example, locStart 4
+                    // and minuteInterval 15 give 01:00.
                     appDrawingArea.DayStart = new TimeSpan(0, locStart * minuteInterval, 0);
                     appDrawingArea.DayEnd = new TimeSpan(0, (locStart + locDuration) * minuteInterval, 0);
 
@@ -623,8 +623,8 @@ namespace Janus.Windows.Schedule
 			// Determine appropriate action to wind up correct number of labels.
 			bool create = false;
 			
-			// Buttons are created once, added to Controls and reused by index aeq. A null cache
-			// entry returns without advancing aeq.
+			// Buttons are created once, added to Controls and reused by index buttonIndex. A null cache
+			// entry returns without advancing buttonIndex.
 			if (this.buttonIndex >= this.buttons.Count)
 				create = true;
 			
@@ -687,7 +687,7 @@ namespace Janus.Windows.Schedule
 			AppointmentRenderer appDrawingArea = null;
 			
 			bool create = false;
-			// The month view keeps its own cache aep and counter aet, separate from the day view
+			// The month view keeps its own cache monthItems and counter monthItemIndex, separate from the day view
 			// cache.
 			if (this.monthItemIndex >= this.monthItems.Count)
 			{
@@ -841,7 +841,7 @@ namespace Janus.Windows.Schedule
 					maxDate = value.Date;
 					this.OnMaxDateChanged(EventArgs.Empty);
 
-					// Weeks is shrunk only when the whole range is shorter than ack weeks,
+					// Weeks is shrunk only when the whole range is shorter than weeks weeks,
 					// rounding up. For example, 10 days gives 1 full week plus a remainder, so 2.
 					int days = (int)maxDate.Subtract(minDate).TotalDays;
 					if (days / 7 < weeks)
@@ -902,7 +902,7 @@ namespace Janus.Windows.Schedule
 			}
 			set
 			{
-				// The comparison uses the full value while aev holds only a date, so a value with
+				// The comparison uses the full value while minDate holds only a date, so a value with
 				// a time part always passes this check.
 				if (this.minDate != value)
 				{
@@ -962,7 +962,7 @@ namespace Janus.Windows.Schedule
 		/// </summary>
 		internal Brush GetBackgroundRender(ScheduleFormatStyle e, Rectangle rc)
 		{
-			// The brush rectangle starts at the client top and grows by zo, so the gradient is
+			// The brush rectangle starts at the client top and grows by headerHeight, so the gradient is
 			// laid over that extended area instead of rc alone.
 			rc.Y = ClientRectangle.Top;
 			rc.Height += headerHeight;
@@ -971,7 +971,7 @@ namespace Janus.Windows.Schedule
 
 		internal Pen GetGridLinePen()
 		{
-			// The pen is created once and cached in aew, and DisposeResources releases it. Callers
+			// The pen is created once and cached in gridPen, and DisposeResources releases it. Callers
 			// must not dispose it.
 			if (gridPen == null)
 				gridPen = new Pen(GridLineColor);

@@ -33,14 +33,14 @@ namespace Janus.Windows.Schedule
                     // An occurrence isn't stored in the DataBinding: cancel the edit
                     if (appointment.RecurrenceState == RecurrenceState.Occurrence)
                     {
-                        // The edit is cancelled before acw is touched, so this return leaves acw
+                        // The edit is cancelled before handleListChange is touched, so this return leaves handleListChange
                         // as it was.
                         appointment.CancelRowEdit();
                         return;
                     }
 
 
-                    // acw gates UpdateBindingItem in both change handlers. Clearing it stops the
+                    // handleListChange gates UpdateBindingItem in both change handlers. Clearing it stops the
                     // change notifications raised by the writes below from reading the item back
                     // into this appointment. It is set again at the end.
                     handleListChange = false;
@@ -91,15 +91,15 @@ namespace Janus.Windows.Schedule
                         if (appointment.Schedule == null)
                             appointment.schedule = this;
 
-                        // An appointment that fails the filter is taken out of zb, and one that
-                        // passes is put into zb when it is absent.
+                        // An appointment that fails the filter is taken out of appointments, and one that
+                        // passes is put into appointments when it is absent.
                         bool IsEvalAfterFilter = FilterConditionApplied.Execute(appointment);
 
                         if (!IsEvalAfterFilter)
                         {
                             if (appointments.Contains(appointment))
                             {
-                                // ajs is raised only while zb.a runs, and ajb is assigned again
+                                // removingByFilter is raised only while appointments.Detach runs, and schedule is assigned again
                                 // afterwards.
                                 appointment.removingByFilter = true;
                                 appointments.Detach(appointment);
@@ -123,7 +123,7 @@ namespace Janus.Windows.Schedule
                         listManager.EndCurrentEdit();
                 }
 
-                // This runs even when adk is null, so acw is always true once this branch ends.
+                // This runs even when listManager is null, so handleListChange is always true once this branch ends.
                 handleListChange = true;
             }
         }
@@ -162,7 +162,7 @@ namespace Janus.Windows.Schedule
 
                 // The appointment's current values are the defaults. A field without a descriptor,
                 // or whose value is null or DBNull, keeps what the appointment already has. The
-                // owner is the exception: when ads is set, a null or DBNull value clears it.
+                // owner is the exception: when ownerProperty is set, a null or DBNull value clears it.
                 object objOwner = updateAppointment.customObject;
 
                 DateTime startTime = updateAppointment.startTime;
@@ -295,7 +295,7 @@ namespace Janus.Windows.Schedule
             {
                 appointmentsLayoutDirty = true;
 
-                // The appointment is removed from both zb and zc.
+                // The appointment is removed from both appointments and allAppointments.
                 appointments.Detach(deleteAppointment);
                 allAppointments.Detach(deleteAppointment);
                 layoutDirty = true;
@@ -344,7 +344,7 @@ namespace Janus.Windows.Schedule
                 if (DoesListSupportChangeNotification())
                 {
                     // With a notifying list, a rebuild happens here only when the list differs
-                    // from acy. A reset of the same list arrives through _ListChanged as Reset.
+                    // from dataList. A reset of the same list arrives through _ListChanged as Reset.
                     if (ListManager.List != dataList)
                     {
                         appointments.DetachAll();
@@ -361,7 +361,7 @@ namespace Janus.Windows.Schedule
                     appointments.DetachAll();
                     allAppointments.DetachAll();
 
-                    // aat is raised only for the duration of X().
+                    // dataBinding is raised only for the duration of RefreshData().
                     dataBinding = true;
                     RefreshData();
                     dataBinding = false;
@@ -380,7 +380,7 @@ namespace Janus.Windows.Schedule
             switch (ev.ListChangedType)
             {
                 case ListChangedType.ItemDeleted:
-                    // Deletions are ignored while acr is false.
+                    // Deletions are ignored while handleListRemove is false.
                     if (!handleListRemove)
                         return;
 
@@ -410,7 +410,7 @@ namespace Janus.Windows.Schedule
                     break;
 
                 case ListChangedType.ItemMoved:
-                    // A move without an old index is handled as an add, including the acx check.
+                    // A move without an old index is handled as an add, including the bindingListChanged check.
                     if (ev.OldIndex < 0)
                         goto case ListChangedType.ItemAdded;
 
@@ -501,12 +501,12 @@ namespace Janus.Windows.Schedule
                 return;
             }
 
-            // Without adk nothing is wired yet, so the connection is always set up.
+            // Without listManager nothing is wired yet, so the connection is always set up.
             if (listManager == null)
                 force = true;
 
-            // When N() is set, the passed source and member aren't stored, and binding goes
-            // through aea, which CreateAutoTable() creates when it is missing. Without a BindingContext, a fresh
+            // When UsesAutoTable() is set, the passed source and member aren't stored, and binding goes
+            // through autoTable, which CreateAutoTable() creates when it is missing. Without a BindingContext, a fresh
             // one is used.
             if (!UsesAutoTable())
             {

@@ -50,7 +50,7 @@ namespace Janus.Windows.Schedule
 				// load the layouts
 				this.layouts.Clear();
 
-				// adi is cleared before reading, so a layout without "ScheduleLayouts" leaves the
+				// layouts is cleared before reading, so a layout without "ScheduleLayouts" leaves the
 				// collection empty rather than keeping the old layouts.
 				pv = r["ScheduleLayouts"];
 				if (pv != null)
@@ -121,7 +121,7 @@ namespace Janus.Windows.Schedule
 				this.selectedAppointments.Clear();
 				this.UpdateSelectedAppointments();
 
-                // abt is stored even when the value is not in zb. In that case only the previous
+                // currentAppointment is stored even when the value is not in appointments. In that case only the previous
                 // selection is cleared, and no scrolling, redraw or edit takes place.
                 if (appointments.Contains(value))
                 {
@@ -154,8 +154,8 @@ namespace Janus.Windows.Schedule
                 // attaches the handlers twice.
                 if (listManager != value)
                 {
-                    // The old manager is detached before adk is replaced, because
-                    // FreeCurrencyManager removes handlers from whatever adk holds at the time.
+                    // The old manager is detached before listManager is replaced, because
+                    // FreeCurrencyManager removes handlers from whatever listManager holds at the time.
                     FreeCurrencyManager();
 
                     listManager = value;
@@ -339,7 +339,7 @@ namespace Janus.Windows.Schedule
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 if (!info.Equals(settingsMemberInfo))
                 {
-                    // Same rules as OwnerMember; the field part goes to aeh, which
+                    // Same rules as OwnerMember; the field part goes to settingsMemberName, which
                     // SettingsMemberField reads when not auto-mapping.
                     if (!AutoMapFields)
                     {
@@ -388,7 +388,7 @@ namespace Janus.Windows.Schedule
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 if (!info.Equals(startTimeMemberInfo))
                 {
-                    // Same rules as OwnerMember; the field part goes to aeb, which
+                    // Same rules as OwnerMember; the field part goes to startTimeMemberName, which
                     // StartTimeMemberField reads when not auto-mapping.
                     if (!AutoMapFields)
                     {
@@ -437,7 +437,7 @@ namespace Janus.Windows.Schedule
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 if (!info.Equals(endTimeMemberInfo))
                 {
-                    // Same rules as OwnerMember; the field part goes to aec, which
+                    // Same rules as OwnerMember; the field part goes to endTimeMemberName, which
                     // EndTimeMemberField reads when not auto-mapping.
                     if (!AutoMapFields)
                     {
@@ -466,7 +466,7 @@ namespace Janus.Windows.Schedule
             {
                 if (this.dataBinding)
                 {
-                    // This throws whenever aat is set, so a write made while the schedule is
+                    // This throws whenever dataBinding is set, so a write made while the schedule is
                     // loading fails instead of changing the source in the middle of the load.
                     throw new InvalidOperationException("Schedule is already beeing loaded. Can not perform the operation because it cause a recursive loading.");
                 }
@@ -499,7 +499,7 @@ namespace Janus.Windows.Schedule
         internal void SetAppointmentValue(ScheduleAppointment rk, string field, object val)
         {
             // The appointment's own row takes precedence. Otherwise a non-negative AppendAppIndex
-            // selects the row in adk.List, and a negative index writes nothing.
+            // selects the row in listManager.List, and a negative index writes nothing.
             if (rk.DataRow != null)
             {
                 this.SetDataRowValue(rk.DataRow, field, val);
@@ -523,7 +523,7 @@ namespace Janus.Windows.Schedule
         {
             if (rk.DataRow != null)
             {
-                // The field index selects an entry of adc, and that entry's DataMember names the
+                // The field index selects an entry of fields, and that entry's DataMember names the
                 // property to write.
                 this.SetDataRowValue(rk.DataRow, fields[field].DataMember , val);
             }
@@ -651,7 +651,7 @@ namespace Janus.Windows.Schedule
         {
             try
             {
-                // An index outside adc is caught here and gives null rather than an exception.
+                // An index outside fields is caught here and gives null rather than an exception.
                 return this.GetAppointmentValue(rk, fields[field].DataMember );
             }
             catch
@@ -741,7 +741,7 @@ namespace Janus.Windows.Schedule
 				BindingMemberInfo info = new BindingMemberInfo(value);
 				if (!info.Equals(this.textMemberInfo))
 				{
-                    // Same rules as OwnerMember; the field part goes to aed, which TextMemberField
+                    // Same rules as OwnerMember; the field part goes to textMemberName, which TextMemberField
                     // reads when not auto-mapping.
                     if (!AutoMapFields)
 					{
@@ -790,7 +790,7 @@ namespace Janus.Windows.Schedule
 				BindingMemberInfo info = new BindingMemberInfo(value);
 				if (!info.Equals(this.descriptionMemberInfo))
 				{
-                    // Same rules as OwnerMember; the field part goes to aee, which
+                    // Same rules as OwnerMember; the field part goes to descriptionMemberName, which
                     // DescriptionMemberField reads when not auto-mapping.
                     if (!AutoMapFields)
 					{
@@ -895,7 +895,7 @@ namespace Janus.Windows.Schedule
 						this.autoTable.Columns.Remove(field.DataMember);
 						break;
 					case FieldEditType.Clear:
-						// Clear rebuilds the whole table from adc, which releases the current one
+						// Clear rebuilds the whole table from fields, which releases the current one
 						// together with its rows.
 						this.CreateAutoTable();
 						break;
@@ -916,8 +916,8 @@ namespace Janus.Windows.Schedule
 			{
 				if (autoMapFields != value)
 				{
-                    // When turning off, the internal table is released while adz is still true.
-                    // When turning on, a new table is built only after adz is set.
+                    // When turning off, the internal table is released while autoMapFields is still true.
+                    // When turning on, a new table is built only after autoMapFields is set.
                     if (autoMapFields)
 					{
                         ReleaseDataSource();
@@ -1083,7 +1083,7 @@ namespace Janus.Windows.Schedule
 			autoTable = new DataTable("Appointments");
 
 			// The seven fixed columns use the names returned by the *MemberField properties while
-			// adz is true.
+			// autoMapFields is true.
 			autoTable.Columns.Add("$_ScheduleStartTime_$", typeof(DateTime));
 			autoTable.Columns.Add("$_ScheduleEndTime_$", typeof(DateTime));
 			autoTable.Columns.Add("$_ScheduleText_$", typeof(string ));
@@ -1092,7 +1092,7 @@ namespace Janus.Windows.Schedule
 			autoTable.Columns.Add("$_ScheduleRecurrenceInfo_$", typeof(string ));
 			autoTable.Columns.Add("$_ScheduleSettings_$", typeof(string ));
 
-			// One column is added per entry of adc. A DataMember that repeats another column name,
+			// One column is added per entry of fields. A DataMember that repeats another column name,
 			// including a fixed name, makes Columns.Add throw DuplicateNameException.
 			foreach (ScheduleField col in fields)
 			{
@@ -1107,7 +1107,7 @@ namespace Janus.Windows.Schedule
 			if (autoTable != null)
 			{
 				// Setting ListManager to null afterwards detaches the handlers and reloads with no
-				// list. A source that was not built by CreateAutoTable is left alone, because aea
+				// list. A source that was not built by CreateAutoTable is left alone, because autoTable
 				// is null then.
 				autoTable.Dispose();
 				this.autoTable = null;
@@ -1158,7 +1158,7 @@ namespace Janus.Windows.Schedule
 			}
 			else
 			{
-				// This is a linear search over zc. For a DataRowView, a match is either the view
+				// This is a linear search over allAppointments. For a DataRowView, a match is either the view
 				// itself or its underlying DataRow, so callers may pass either one.
 				foreach (ScheduleAppointment row in this.allAppointments)
 				{
@@ -1254,7 +1254,7 @@ namespace Janus.Windows.Schedule
 
 					this.OnApplyingFilter(cancelEvent);
 
-					// A cancelled ApplyingFilter leaves aej unchanged, and FilterApplied is not
+					// A cancelled ApplyingFilter leaves filterCondition unchanged, and FilterApplied is not
 					// raised.
 					if (!cancelEvent.Cancel)
 					{

@@ -33,16 +33,16 @@ namespace Janus.Windows.Schedule
 				{
 					if (this.view == ScheduleView.DayView)
 					{
-						// The enum's integer value divides 60, and yy is then used as the slot
-						// length in minutes: a value of 4 gives 15. yy must be set before
-						// AlignRangeToInterval, which rounds with it. afx changes only after the
+						// The enum's integer value divides 60, and minuteInterval is then used as the slot
+						// length in minutes: a value of 4 gives 15. minuteInterval must be set before
+						// AlignRangeToInterval, which rounds with it. interval changes only after the
 						// range is aligned.
 						this.minuteInterval = 60 / (int)value;
 						this.AlignRangeToInterval();
 						this.interval = value;
 						this.RefreshHours();
 						this.Relayout(null);
-						// The first visible time goes through b() so that it fits the new slot
+						// The first visible time goes through ClampToVisibleHours so that it fits the new slot
 						// size.
 						this.FirstVisibleTime = this.ClampToVisibleHours(this.FirstVisibleTime);
 					}
@@ -59,14 +59,14 @@ namespace Janus.Windows.Schedule
 		private void AlignRangeToInterval()
 		{
 			TimeSpan time = this.selectionRange.Start.TimeOfDay;
-			// Minutes are rounded down to a multiple of yy. With yy = 15, a start of 9:07 gives
+			// Minutes are rounded down to a multiple of minuteInterval. With minuteInterval = 15, a start of 9:07 gives
 			// 540, which is 9:00.
 			int min = time.Hours * 60 + time.Minutes / this.minuteInterval * this.minuteInterval;
 			DateTime tmpStart = this.selectionRange.Start.Date.AddMinutes(min);
 
 			time = this.selectionRange.End.TimeOfDay;
 			int max = time.Hours * 60 + time.Minutes / this.minuteInterval * this.minuteInterval;
-			// A range that rounds to zero or negative length is widened to one slot. With yy = 15,
+			// A range that rounds to zero or negative length is widened to one slot. With minuteInterval = 15,
 			// 9:07–9:10 becomes 9:00–9:15.
 			if (max <= min)
 				max += this.minuteInterval;
@@ -126,7 +126,7 @@ namespace Janus.Windows.Schedule
 
 		private int GetRowCount()
 		{
-			// With DayStartHour 8 and yy = 30 this is 16.
+			// With DayStartHour 8 and minuteInterval = 30 this is 16.
 			return (this.DayStartHour * 60) / this.minuteInterval;
 		}
 		private void ScrollToPreviousDate()
@@ -144,14 +144,14 @@ namespace Janus.Windows.Schedule
 			int dnumber = 7;
 			if (this.view == ScheduleView.MonthView)
 			{
-				// Month view shows ack weeks at once, so its visible span is ack * 7 days. Week
+				// Month view shows weeks weeks at once, so its visible span is weeks * 7 days. Week
 				// view shows 7.
 				dnumber = this.weeks * 7;
 			}
 
 			DateTime date = this.currentDate.AddDays(iday);
-			// A shift is rejected if the last visible day would fall after e(aeu) or the first
-			// before f(aev). The scroll bar is then set back to acm and ze is left unchanged.
+			// A shift is rejected if the last visible day would fall after EndDay(maxDate) or the first
+			// before FirstDay(minDate). The scroll bar is then set back to firstVisibleRow and currentDate is left unchanged.
 			if (date.AddDays(dnumber - 1) > this.EndDay(this.maxDate))
 			{
 				base.verticalScroll.Value = this.firstVisibleRow;
@@ -175,7 +175,7 @@ namespace Janus.Windows.Schedule
 			if (value != this.firstVisibleRow)
 			{
 				// This uses the same rule as ScrollToPreviousDate: one unit is seven days, and an
-				// out-of-range position puts the scroll bar back to acm.
+				// out-of-range position puts the scroll bar back to firstVisibleRow.
 				int iday = (value - this.firstVisibleRow) * 7;
 				int dnumber = 7;
 
@@ -202,7 +202,7 @@ namespace Janus.Windows.Schedule
 				OnScroll(EventArgs.Empty);
 				Invalidate();
 			}
-			// yx is disposed on every call, even when the position did not change.
+			// hiddenAppointmentsWindow is disposed on every call, even when the position did not change.
 			if (this.hiddenAppointmentsWindow != null)
 			{
 				this.hiddenAppointmentsWindow.Dispose();
@@ -248,7 +248,7 @@ namespace Janus.Windows.Schedule
 						SetVerticalScrollValue(base.verticalScroll.Value);
 						break;
 				}
-				// With ContinuousScroll set, acm is made to follow the scroll-bar position after
+				// With ContinuousScroll set, firstVisibleRow is made to follow the scroll-bar position after
 				// the call.
 				if (this.firstVisibleRow != base.verticalScroll.Value && this.continuousScroll) this.firstVisibleRow = base.verticalScroll.Value;
 			}
@@ -340,7 +340,7 @@ namespace Janus.Windows.Schedule
 			{
 				switch (scrollCode)
 				{
-					// Codes 7, 8 and 12 are tracked through j() and acq. All other codes go
+					// Codes 7, 8 and 12 are tracked through horizontalScroll and firstColumn. All other codes go
 					// through verticalScroll.
 					case 7:
 					case 8:
@@ -353,7 +353,7 @@ namespace Janus.Windows.Schedule
 							base.verticalScroll.Value = this.firstVisibleRow;
 							return;
 						}
-						// In day view the stored vertical position is aci.c(), or 0 when aci is
+						// In day view the stored vertical position is timeRowScroll.GetPosition(), or 0 when timeRowScroll is
 						// null.
 						int t = 0;
 						if (this.timeRowScroll != null)
@@ -427,7 +427,7 @@ namespace Janus.Windows.Schedule
 		private void AddTimeSpanToAppointments(TimeSpan span, ScheduleAppointmentOwner csa)
 		{
 			this.dragDate = this.dragDate.Add(span);
-			// The loop runs over a copy of aez, so changes made to aez while appointments move do
+			// The loop runs over a copy of selectedAppointments, so changes made to selectedAppointments while appointments move do
 			// not break the enumeration.
 			ArrayList arrayList = new ArrayList();
 			foreach (ScheduleAppointment sa in this.selectedAppointments)
@@ -451,7 +451,7 @@ namespace Janus.Windows.Schedule
 					value = sa.Owner;
 				}
 				DroppingAppointmentEventArgs e = new DroppingAppointmentEventArgs(sa, date, value2, value);
-				// DroppingAppointment is raised only while abd is false, and a handler may cancel
+				// DroppingAppointment is raised only while dragStarted is false, and a handler may cancel
 				// the move.
 				if (!this.dragStarted)
 				{
@@ -463,7 +463,7 @@ namespace Janus.Windows.Schedule
 					{
 						if (this.GroupsByOwner())
 						{
-							// akc is switched to the target owner while a() runs. It is then
+							// customObject is switched to the target owner while InitializerDate runs. It is then
 							// restored and the owner is set through the Owner property.
 							object lastOwner = sa.customObject;
 							sa.customObject = csa.Value;
@@ -482,7 +482,7 @@ namespace Janus.Windows.Schedule
 						{
 							sa.Move(date, value2);
 						}
-						// A change is recorded only when akd differs from the new start.
+						// A change is recorded only when startTime differs from the new start.
 						if (sa.startTime != date)
 						{
 							sa.SetDragChanged(true);
@@ -532,8 +532,8 @@ namespace Janus.Windows.Schedule
 				base.OnDragLeave(e);
 				if (this.dragStarted)
 				{
-					// The dragged copies in abb are reset to their aiu originals and removed from
-					// zb. The originals go back into aez, and abp is pointed back at its original.
+					// The dragged copies in draggedAppointments are reset to their sourceAppointment originals and removed from
+					// appointments. The originals go back into selectedAppointments, and draggedAppointment is pointed back at its original.
 					if (this.copyAppointmentWhileDragging)
 					{
 						this.selectedAppointments.RemoveAllSilent();
@@ -557,7 +557,7 @@ namespace Janus.Windows.Schedule
 							sa.SetDragChanged(false);
 						}
 					}
-					// The drag anchor returns to abf.
+					// The drag anchor returns to dragAnchorDate.
 					this.dragDate = this.dragAnchorDate;
 					this.layoutDirty = true;
 					this.appointmentsLayoutDirty = true;
@@ -632,7 +632,7 @@ namespace Janus.Windows.Schedule
 			if (!this.GroupsByOwner())
 			{
 				// Without owners, appointments move only when the day changes. With owners, they
-				// also move when abp's owner differs from the target.
+				// also move when draggedAppointment's owner differs from the target.
 				if (currentTime.Date != this.dragDate.Date)
 				{
 					TimeSpan span = currentTime.Subtract(this.dragDate);
@@ -675,9 +675,9 @@ namespace Janus.Windows.Schedule
 						}
 						else if (this.draggedAppointment.startTime != sda.GetDate() || this.draggedAppointment.duration.TotalHours < 24)
 						{
-							// Each dragged appointment keeps its day offset from abp, and its
+							// Each dragged appointment keeps its day offset from draggedAppointment, and its
 							// length in days is rounded up, so 1.5 days becomes 2. No move happens
-							// when abp already starts on the hit day and spans 24 hours or more.
+							// when draggedAppointment already starts on the hit day and spans 24 hours or more.
 							int dif = 0;
 							int difd = 0;
 							this.dragDate = sda.GetDate().Date;
@@ -707,14 +707,14 @@ namespace Janus.Windows.Schedule
 				{
 					if (dsa.ColumnBounds.Contains(point))
 					{
-						// The owner is looked up at the cursor's x just below zo, so it does not
+						// The owner is looked up at the cursor's x just below headerHeight, so it does not
 						// depend on the cursor's y.
 						ScheduleAppointmentOwner cs = this.FindColumnOwnerAt(point.X + ClientRectangle.Left + 1, this.headerHeight + 10);
 						if (cs != null)
 						{
 							if (this.dragType == DragType.ResizeRight)
 							{
-								// Resizing applies only when the hit owner holds abp's owner.
+								// Resizing applies only when the hit owner holds draggedAppointment's owner.
 								if (cs.IsValueEqual(this.draggedAppointment.Owner))
 									this.draggedAppointment.EndTime = dsa.GetDate().AddDays(1);
 							}
@@ -797,7 +797,7 @@ namespace Janus.Windows.Schedule
 		{
 			if (this.UsesAutoTable())
 			{
-				// When N() is true, the names returned by R, Q, O, P and S are left out of the
+				// When UsesAutoTable() is true, the names returned by R, Q, O, P and S are left out of the
 				// field list.
 				if (newValue.Equals(this.R()))
 					return false;
@@ -849,7 +849,7 @@ namespace Janus.Windows.Schedule
 			{
 				Point point = Cursor.Position;
 				point = PointToClient(point);
-				// Buttons in aeo are tested in control coordinates, and those in aep in acf
+				// Buttons in dayItems are tested in control coordinates, and those in monthItems in headerControl
 				// coordinates.
 				foreach (AppointmentRenderer sb in this.dayItems)
 				{
@@ -879,7 +879,7 @@ namespace Janus.Windows.Schedule
 					DateTime EndTime;
 					// A point off the time grid returns without adding an appointment or raising
 					// DoubleClick. Otherwise the new appointment is one slot long, for example
-					// 9:30–10:00 with yy = 30.
+					// 9:30–10:00 with minuteInterval = 30.
 					if (StartTime != DateTime.MinValue)
 						EndTime = StartTime.AddMinutes(this.minuteInterval);
 					else
@@ -887,7 +887,7 @@ namespace Janus.Windows.Schedule
 					ScheduleAppointment sa = new ScheduleAppointment(StartTime, EndTime);
 					if (this.CurrentOwner != null)
 						sa.Owner = CurrentOwner.Value;
-					// agl is set before zb.Add so that it is already in place while the add runs.
+					// addAction is set before appointments.Add so that it is already in place while the add runs.
 					this.addAction = AddAction.DoubleClick;
 					this.appointments.Add(sa);
 				}
@@ -932,7 +932,7 @@ namespace Janus.Windows.Schedule
 							sa.Owner = CurrentOwner.Value;
 						this.addAction = AddAction.Typing;
 						this.appointments.Add(sa);
-						// The add may not leave the appointment in zb. The steps below run only
+						// The add may not leave the appointment in appointments. The steps below run only
 						// when it did.
 						if (this.appointments.Contains(sa))
 						{
@@ -941,7 +941,7 @@ namespace Janus.Windows.Schedule
 							this.editedAppointment = sa;
 							this.appointmentsLayoutDirty = true;
 							this.SelectWithModifierKeys(sa);
-							// Layout is redone before a(sa) looks up the appointment's button, and
+							// Layout is redone before FindAppointmentItem(sa) looks up the appointment's button, and
 							// the typed character becomes its first text.
 							if (this.view == ScheduleView.DayView)
 							{
@@ -989,9 +989,9 @@ namespace Janus.Windows.Schedule
 				{
 					if (!this.headerControl.Bounds.Contains(positionToCheck))
 					{
-						// Scrolling starts when the cursor is within aar pixels of an edge and,
-						// unless acc is empty, has moved more than 5 pixels toward that edge. agi
-						// selects vertical scrolling and agj the forward direction, as
+						// Scrolling starts when the cursor is within rowHeight pixels of an edge and,
+						// unless autoScrollAnchor is empty, has moved more than 5 pixels toward that edge. autoScrollVertical
+						// selects vertical scrolling and autoScrollForward the forward direction, as
 						// OnScrollTimerTick reads them.
 						if (positionToCheck.Y + this.rowHeight > this.GetClientBottom())
 						{
@@ -1037,7 +1037,7 @@ namespace Janus.Windows.Schedule
 			}
 			if (isNeedToScroll)
 			{
-				// acc is cleared once scrolling starts, and only one timer is ever created.
+				// autoScrollAnchor is cleared once scrolling starts, and only one timer is ever created.
 				this.autoScrollAnchor = Point.Empty;
 				if (this.autoScrollTimer == null)
 				{
@@ -1048,8 +1048,8 @@ namespace Janus.Windows.Schedule
 				}
 				return true;
 			}
-			// When no edge is hit, the direction flags are cleared. If agv is set and the cursor
-			// is outside agw, the drop on agw is undone.
+			// When no edge is hit, the direction flags are cleared. If scrolling is set and the cursor
+			// is outside ownerDropDown, the drop on ownerDropDown is undone.
 			this.ClearDropAction();
 			this.autoScrollVertical = false;
 			this.autoScrollForward = false;
@@ -1112,7 +1112,7 @@ namespace Janus.Windows.Schedule
 				{
 					int widthspace = this.GetClientRight() - (this.dayAreaLeft - 4);
 					// Spacing is the width divided by the number of columns that fit at the
-					// cursor's distance, capped at acj.Count. For example, 600 pixels with the
+					// cursor's distance, capped at dayColumns.Count. For example, 600 pixels with the
 					// cursor 150 in gives 4 columns spaced 150 apart.
 					int numberofcol = widthspace / i;
 					if (numberofcol > this.dayColumns.Count)
@@ -1183,8 +1183,8 @@ namespace Janus.Windows.Schedule
 				}
 			}
 
-			// Otherwise the whole unit must lie between aap and aaq on the same day, on a day
-			// flagged in aag. With 8:00–17:00 and 30-minute units, 16:30 counts as working time
+			// Otherwise the whole unit must lie between workingHourStart and workingHourEnd on the same day, on a day
+			// flagged in workWeek. With 8:00–17:00 and 30-minute units, 16:30 counts as working time
 			// but 16:45 does not.
 			if (date >= date.Date.Add(this.workingHourStart))
 				if ((date.Add(unitSpan) <= date.Date.Add(this.workingHourEnd)) &&
@@ -1241,7 +1241,7 @@ namespace Janus.Windows.Schedule
 							return;
 						}
 						// One slot is added to the cursor's slot time to get the end, so the 10:00
-						// slot with yy = 30 gives 10:30. The end is kept at least one slot after
+						// slot with minuteInterval = 30 gives 10:30. The end is kept at least one slot after
 						// the start.
 						dt = dt.AddMinutes(this.minuteInterval);
 						if (dt < this.draggedAppointment.StartTime.Add(NewTimeSpan))
@@ -1281,8 +1281,8 @@ namespace Janus.Windows.Schedule
 								}
 								DateTime tsa = sa.StartTime.Add(span);
 								TimeSpan duration;
-								// While the all-day area is shown, an appointment whose ajx is 24
-								// hours or more gets a one-slot duration. If its ajo is also that
+								// While the all-day area is shown, an appointment whose duration is 24
+								// hours or more gets a one-slot duration. If its duration is also that
 								// long, it is placed at dt instead of being shifted by span.
 								if (sa.duration.TotalHours >= 24 && this.ShowAllDayArea)
 								{

@@ -22,7 +22,7 @@ namespace Janus.Windows.Schedule
             if (this.IsLoadingAppointments())
                 return true;
 
-            // If a field's member is set and aat is true, the change throws instead of returning
+            // If a field's member is set and dataBinding is true, the change throws instead of returning
             // false, so this method never returns false. Change kinds not listed are always
             // allowed.
             switch (change)
@@ -146,7 +146,7 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                // An empty aav means no colour was set, and a default is derived: a fixed colour
+                // An empty gridColor means no colour was set, and a default is derived: a fixed colour
                 // for an Office2003 grid in the single-day view, otherwise ControlDark.
                 if (this.gridColor.IsEmpty)
                 {
@@ -206,8 +206,8 @@ namespace Janus.Windows.Schedule
         }
         private bool FirstRecurrencePatternVisible(ArrayList appointments)
         {
-            // Returns true only when abp.startDate equals aax and at least one listed day is
-            // missing from zf. An empty list gives false, and every item must be a DateTime or the
+            // Returns true only when draggedAppointment.startDate equals dragStartTime and at least one listed day is
+            // missing from dates. An empty list gives false, and every item must be a DateTime or the
             // cast throws.
             if (this.draggedAppointment.startTime == this.dragStartTime)
                 foreach (DateTime day in appointments)
@@ -219,7 +219,7 @@ namespace Janus.Windows.Schedule
 
         protected override void OnGotFocus(EventArgs e)
         {
-            // abl stops repeated focus notifications from re-running the base handler and
+            // focusNotified stops repeated focus notifications from re-running the base handler and
             // repainting.
             if (!this.focusNotified)
             {
@@ -231,7 +231,7 @@ namespace Janus.Windows.Schedule
 
         protected override void OnLostFocus(EventArgs e)
         {
-            // Focus moving to a child control does not count as a loss. abl stays set, so
+            // Focus moving to a child control does not count as a loss. focusNotified stays set, so
             // regaining focus from the child does not repaint again.
             if (!this.ContainsFocus)
             {
@@ -281,7 +281,7 @@ namespace Janus.Windows.Schedule
             if (keyData == Keys.Down || keyData == Keys.Up ||
                 keyData == Keys.Left || keyData == Keys.Right)
             {
-                // While agy is set, arrow keys are not input keys and are left to dialog key
+                // While dialogKeysMode is set, arrow keys are not input keys and are left to dialog key
                 // processing instead of reaching OnKeyDown.
                 return (!this.dialogKeysMode);
             }
@@ -302,7 +302,7 @@ namespace Janus.Windows.Schedule
 
         private void MoveDuringEditing(TimeSpan delta, Keys keyData)
         {
-            // A zero delta comes from keys with no move, or from a border date equal to abn. It
+            // A zero delta comes from keys with no move, or from a border date equal to caretDate. It
             // leaves everything untouched.
             if (delta != TimeSpan.Zero)
             {
@@ -317,7 +317,7 @@ namespace Janus.Windows.Schedule
                         DateTime day = now;
                         now = this.selectionStart.Add(delta);
                         // Up and Down never cross midnight or leave the DayStartHour to DayEndHour
-                        // band. For example, with yy 30 and DayStartHour 8, pressing Up at 08:00
+                        // band. For example, with minuteInterval 30 and DayStartHour 8, pressing Up at 08:00
                         // gives 07:30; 7.5 is below 8, so nothing moves.
                         if (day == now.Date)
                         {
@@ -340,8 +340,8 @@ namespace Janus.Windows.Schedule
 
                         if (keyData == Keys.Left)
                         {
-                            // Moving Left into a date outside zf steps the view back. In WorkWeek
-                            // the selection is then rebuilt on the last date of zf, with the same
+                            // Moving Left into a date outside dates steps the view back. In WorkWeek
+                            // the selection is then rebuilt on the last date of dates, with the same
                             // time of day and the same length.
                             if (!this.dates.Contains(end.Date))
                             {
@@ -384,7 +384,7 @@ namespace Janus.Windows.Schedule
                     end = start.AddDays(1);               
                 }
 
-                // Moves that would leave the aev to aeu range are dropped, and the selection stays
+                // Moves that would leave the minDate to maxDate range are dropped, and the selection stays
                 // as it was.
                 if (start < this.minDate)
                 {
@@ -395,7 +395,7 @@ namespace Janus.Windows.Schedule
                     return;
                 }
 
-                // abn must hold the new start before HandleMenu runs, because HandleMenu compares
+                // caretDate must hold the new start before HandleMenu runs, because HandleMenu compares
                 // it with DateRange to decide whether to scroll.
                 this.selectionStart = start;
                 this.caretDate = start;
@@ -440,8 +440,8 @@ namespace Janus.Windows.Schedule
             #region Day view
             else
             {
-                // The threshold is acg plus one yy-minute step per vertical scroll position. For
-                // example, acg 08:00, position 4 and yy 30 give 10:00, and a selection ending
+                // The threshold is DayStartTime plus one minuteInterval-minute step per vertical scroll position. For
+                // example, DayStartTime 08:00, position 4 and minuteInterval 30 give 10:00, and a selection ending
                 // after that scrolls down one row.
                 TimeSpan extendedStartTOD = this.DayStartTime.Add(new TimeSpan(0, this.verticalScroll.Value * this.minuteInterval, 0));
                 if (this.selectionRange.End.TimeOfDay > extendedStartTOD)
@@ -492,7 +492,7 @@ namespace Janus.Windows.Schedule
                         {
                             if (visibleOwners.Count > 0)
                             {
-                                // This reduces the offset to its remainder modulo yz.Count. For
+                                // This reduces the offset to its remainder modulo visibleOwners.Count. For
                                 // example, in grouping mode with 3 owners, offset 4 and day index
                                 // 2, the coordinate is 3 * 2 + 1 = 7.
                                 while (offset >= visibleOwners.Count)
@@ -527,7 +527,7 @@ namespace Janus.Windows.Schedule
                 this.Update(null);
 
                 dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
-                // When the re-read date is not later than abn's date, abn itself is returned. The
+                // When the re-read date is not later than caretDate's date, caretDate itself is returned. The
                 // caller then gets a zero delta and nothing moves.
                 if (dt > this.caretDate.Date)
                     return dt;
@@ -562,14 +562,14 @@ namespace Janus.Windows.Schedule
             if (e.Handled)
                 return;
             
-            // Delete needs abq set and agf clear.
+            // Delete needs allowDelete set and editing clear.
             if (e.KeyData == Keys.Delete && this.allowDelete && !this.editing)
             {
                 for (int appointmentIndex = 0; appointmentIndex < this.selectedAppointments.Count; appointmentIndex++)
                 {
                     ScheduleAppointment selectedAppointment = this.selectedAppointments[appointmentIndex];
                     selectedAppointment.Delete();
-                    // Delete can remove the appointment from aez. The index is then stepped back
+                    // Delete can remove the appointment from selectedAppointments. The index is then stepped back
                     // so the item that slides into this slot is not skipped, and whatever remains
                     // is cleared after the loop.
                     if (!this.selectedAppointments.Contains(selectedAppointment))
@@ -624,7 +624,7 @@ namespace Janus.Windows.Schedule
                                             this.CurrentOwner = targetColumn.GetOwner();
 
                                         // In the single-day view, Left first steps one column back
-                                        // within acj. It keeps the time of day and a yy-minute
+                                        // within dayColumns. It keeps the time of day and a minuteInterval-minute
                                         // span, and in grouping mode the column's owner becomes
                                         // CurrentOwner.
                                         this.selectionStart = targetColumn.GetDate().Add(this.selectionStart.TimeOfDay);
@@ -700,7 +700,7 @@ namespace Janus.Windows.Schedule
                         break;
                     case Keys.Up:
                         // Up and Down step a week in the month view, a day in the week view, and
-                        // yy minutes in the other views.
+                        // minuteInterval minutes in the other views.
                         if (this.view == ScheduleView.MonthView)
                         {
                             delta = new TimeSpan(-7, 0, 0, 0);
@@ -737,7 +737,7 @@ namespace Janus.Windows.Schedule
 
         private void EnsureSelectionDateRange()
         {
-            // The selection is clamped into aev..aeu before it is clipped to the shown days.
+            // The selection is clamped into minDate..maxDate before it is clipped to the shown days.
             if (this.selectionRange.Start < this.minDate)
             {
                 this.SetSelectionDateRange(this.minDate, this.SelectedDays.End);
@@ -747,11 +747,11 @@ namespace Janus.Windows.Schedule
                 this.SetSelectionDateRange(this.SelectedDays.Start, this.maxDate);
             }
 
-            // Skipped when zf is empty or abm is set.
+            // Skipped when dates is empty or keyboardNavigating is set.
             if (this.dates.Count > 0 && !this.keyboardNavigating)
             {
-                // If aca's date is not shown, aca moves to the first shown day, but never before
-                // aev. The single-day view keeps aca's time of day and a yy-minute span.
+                // If selectionStart's date is not shown, selectionStart moves to the first shown day, but never before
+                // minDate. The single-day view keeps selectionStart's time of day and a minuteInterval-minute span.
                 if (!this.dates.Contains(this.selectionStart.Date))
                 {
                     if (this.view != ScheduleView.SingleDay)
@@ -831,8 +831,8 @@ namespace Janus.Windows.Schedule
                     }
                 }
 
-                // Falls back to the first or last item. Both callers check that zs is non-empty
-                // first, since zs[0] would throw on an empty list.
+                // Falls back to the first or last item. Both callers check that dayAppointments is non-empty
+                // first, since dayAppointments[0] would throw on an empty list.
                 if (isAfter)
                     return (ScheduleAppointment)this.dayAppointments[0];
                 else
@@ -873,7 +873,7 @@ namespace Janus.Windows.Schedule
                 }
             }
 
-            // An appointment not found in zs triggers SelectNextAppointment only when a start date
+            // An appointment not found in dayAppointments triggers SelectNextAppointment only when a start date
             // was given.
             if (appointmentsStartDate != DateTime.MinValue)
             {
@@ -889,7 +889,7 @@ namespace Janus.Windows.Schedule
             DateTime start = DateTime.MinValue;
 
             // Forward scans columns from the first, backward from the last. Either way, the first
-            // appointment of the first column that has one is selected, and forward reloads zs per
+            // appointment of the first column that has one is selected, and forward reloads dayAppointments per
             // column only in the single-day view.
             if (isAfter)
             {
@@ -915,7 +915,7 @@ namespace Janus.Windows.Schedule
 
                         // The selection starts no earlier than the column's date. For example, an
                         // appointment from 22:00 the day before, shown in this column, gives a
-                        // selection at 00:00 lasting yy minutes.
+                        // selection at 00:00 lasting minuteInterval minutes.
                         start = dayColumn.GetDate();
                         if (nextAppointmentRectangle.Appointment.StartTime > start)
                             start = nextAppointmentRectangle.Appointment.StartTime;
@@ -963,7 +963,7 @@ namespace Janus.Windows.Schedule
                 EnsureVisible(this.selectionRange.Start);
             }
 
-            // With abz cleared, the next SelectNextAppointmentRow starts from abu.Start.
+            // With pressedRenderer cleared, the next SelectNextAppointmentRow starts from selectionRange.Start.
             this.pressedRenderer = null;
 
             this.Invalidate();
@@ -976,7 +976,7 @@ namespace Janus.Windows.Schedule
 
 
 
-            // With abz set, the search continues from its appointment. Without an editing
+            // With pressedRenderer set, the search continues from its appointment. Without an editing
             // appointment, the call reports success and moves nothing.
             if (this.pressedRenderer != null)
             {
@@ -1133,7 +1133,7 @@ namespace Janus.Windows.Schedule
             }
             else
             {
-                // Outside the single-day view, only the current zs is used, with no column scan. A
+                // Outside the single-day view, only the current dayAppointments is used, with no column scan. A
                 // null appointment starts from its first or last item.
                 if (this.dayAppointments != null && this.dayAppointments.Count > 0)
                 {

@@ -85,7 +85,7 @@ namespace Janus.Windows.Schedule
 					endTarget = DateTime.MinValue;
 					if (view == ScheduleView.DayView)
 					{
-						// Selects the last slot before aaq. For example, if aaq is 17:00 and yy is
+						// Selects the last slot before workingHourEnd. For example, if workingHourEnd is 17:00 and minuteInterval is
 						// 30, the slot is 16:30–17:00.
 						endTarget = endBaseDay.Add(workingHourEnd.Subtract(new TimeSpan(0, minuteInterval, 0)));
 						SetSelectionRange(new DateRange(endTarget, endTarget.AddMinutes(minuteInterval)));
@@ -166,12 +166,12 @@ namespace Janus.Windows.Schedule
 						}
 						return true;
 					}
-					// Range extension by keyboard needs ace and a caret date other than MinValue.
+					// Range extension by keyboard needs multiSelect and a caret date other than MinValue.
 					if (!multiSelect || caretDate == DateTime.MinValue)
 					{
 						return base.ProcessDialogKey(keyData);
 					}
-					// abm stays set while the key is handled. It is cleared before MovePrevious
+					// keyboardNavigating stays set while the key is handled. It is cleared before MovePrevious
 					// and MoveNext run, and again after the switch.
 					keyboardNavigating = true;
 					switch (keyData)
@@ -193,7 +193,7 @@ namespace Janus.Windows.Schedule
 							timeSpan = TimeSpan.FromDays(-1.0);
 							if (view == ScheduleView.DayView)
 							{
-								// In day view, stepping onto a day that is not in zf pages the
+								// In day view, stepping onto a day that is not in dates pages the
 								// view instead of extending the range.
 								if (!dates.Contains(caretDate.AddDays(-1.0).Date))
 								{
@@ -242,7 +242,7 @@ namespace Janus.Windows.Schedule
 									return true;
 								}
 							}
-							// Shift+Up must not carry abn into the previous day while abn is still
+							// Shift+Up must not carry caretDate into the previous day while caretDate is still
 							// the start of the range.
 							if (caretDate.Date != caretDate.Add(timeSpan).Date && caretDate == selectionRange.Start)
 							{
@@ -278,15 +278,15 @@ namespace Janus.Windows.Schedule
 					keyboardNavigating = false;
 					if (extendSelection)
 					{
-						// a(timeSpan) rejects moves outside aev and aeu. A zero offset, which
+						// IsCaretMoveInRange(timeSpan) rejects moves outside minDate and maxDate. A zero offset, which
 						// comes from a key the switch did not handle, changes nothing but is still
 						// consumed.
 						if (IsCaretMoveInRange(timeSpan) && timeSpan != TimeSpan.Zero)
 						{
 							caretDate = caretDate.Add(timeSpan);
-							// abn has moved before the anchor aca, so the range runs from abn to
+							// caretDate has moved before the anchor selectionStart, so the range runs from caretDate to
 							// the anchor plus one slot or day. If the anchor's day is no longer in
-							// zf, the anchor is reset to abn.Date.
+							// dates, the anchor is reset to caretDate.Date.
 							if (caretDate < selectionStart)
 							{
 								if (!dates.Contains(selectionStart.Date))
@@ -304,15 +304,15 @@ namespace Janus.Windows.Schedule
 							}
 							else if (caretDate > selectionStart)
 							{
-								// If the anchor's day has left zf, the anchor is placed on the day
-								// after abn.
+								// If the anchor's day has left dates, the anchor is placed on the day
+								// after caretDate.
 								if (!dates.Contains(selectionStart.Date))
 								{
 									selectionStart = caretDate.Date.AddDays(1.0);
 								}
 								if (view == ScheduleView.DayView)
 								{
-									// If abn has only reached the current End, it steps once more
+									// If caretDate has only reached the current End, it steps once more
 									// so that the range actually grows by one slot.
 									if (caretDate == selectionRange.End)
 									{
@@ -353,8 +353,8 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// aev is compared with the full date and time, but aeu only with the date, so any time on
-		/// aeu's day passes.
+		/// minDate is compared with the full date and time, but maxDate only with the date, so any time on
+		/// maxDate's day passes.
 		/// </summary>
 		private bool IsCaretMoveInRange(TimeSpan offset)
 		{
@@ -421,7 +421,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// Returns the date alone inside acf, otherwise the date plus the row's time of day.
+		/// Returns the date alone inside headerControl, otherwise the date plus the row's time of day.
 		/// DateTime.MinValue means no hit, and any exception also yields MinValue.
 		/// </summary>
 		private DateTime HitTestDate(System.Drawing.Point location)
@@ -497,7 +497,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// Discards the editor without copying its text back. If the appointment passed is agg, it
+		/// Discards the editor without copying its text back. If the appointment passed is editedAppointment, it
 		/// is also removed from Appointments.
 		/// </summary>
 		internal void CancelAppointmentEditor(ScheduleAppointment appointment)
@@ -548,7 +548,7 @@ namespace Janus.Windows.Schedule
 				}
 				editing = true;
 				pressedRenderer = item;
-				// The Graphics object is disposed even if item.a throws.
+				// The Graphics object is disposed even if item.SetPanelBounds throws.
 				System.Drawing.Graphics val = CreateGraphics();
 				try
 				{
@@ -605,7 +605,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// A null editor is ignored unless abr is set. Before the old editor is disposed, its text
+		/// A null editor is ignored unless keepEditor is set. Before the old editor is disposed, its text
 		/// is written to its appointment.
 		/// </summary>
 		internal void SetAppointmentEditor(AppointmentTextEditor editor)
@@ -687,7 +687,7 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						ArrayList arrayList = (GroupsByOwner() ? appointments.GetAppointmentsBetween(currentAppointment, appointment, CurrentOwner.Value) : appointments.GetAppointmentsBetween(currentAppointment, appointment));
-						// abt is kept across aez.a() so that the Shift anchor survives the
+						// currentAppointment is kept across selectedAppointments.RemoveAllSilent() so that the Shift anchor survives the
 						// clearing of the selection.
 						ScheduleAppointment scheduleAppointment = currentAppointment;
 						selectedAppointments.RemoveAllSilent();
@@ -737,7 +737,7 @@ namespace Janus.Windows.Schedule
 			}
 			set
 			{
-				// aca is reassigned after w(), so the anchor always ends on the new Start.
+				// selectionStart is reassigned after w(), so the anchor always ends on the new Start.
 				if (selectionRange.Start != value.Start || selectionRange.End != value.End)
 				{
 					selectionRange = value;
@@ -756,7 +756,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// Unlike SelectedDays, this does not touch aca, call w() or invalidate.
+		/// Unlike SelectedDays, this does not touch selectionStart, call w() or invalidate.
 		/// </summary>
 		private void SetSelectionRange(DateRange range)
 		{
@@ -787,8 +787,8 @@ namespace Janus.Windows.Schedule
 			}
 			set
 			{
-				// The value is clamped only when it differs from abv. An equal value still resets
-				// aci and aco and calls an().
+				// The value is clamped only when it differs from firstVisibleTime. An equal value still resets
+				// timeRowScroll and hourScrollPosition and calls RefreshHours().
 				if (firstVisibleTime != value)
 				{
 					value = ClampToVisibleHours(value);
@@ -809,7 +809,7 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>
 		/// Clamps to the visible hours. With DayStartHour 8, 06:30 becomes 08:00. With DayEndHour
-		/// 18 and yy 30, 19:00 becomes 17:30, while 18:45 passes unchanged because its whole hour
+		/// 18 and minuteInterval 30, 19:00 becomes 17:30, while 18:45 passes unchanged because its whole hour
 		/// is not &gt; 18.
 		/// </summary>
 		private TimeSpan ClampToVisibleHours(TimeSpan time)
@@ -912,7 +912,7 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// True once the point leaves a box twice DragSize, centred on acb. For example, acb.X 100
+		/// True once the point leaves a box twice DragSize, centred on mouseDownPoint. For example, mouseDownPoint.X 100
 		/// with a width of 4 gives 96 to 103.
 		/// </summary>
 		private bool HasLeftDragBox(int x, int y)
@@ -1015,8 +1015,8 @@ namespace Janus.Windows.Schedule
 		}
 
 		/// <summary>
-		/// An appointment can have several items. The item whose kg.Date equals abx is preferred.
-		/// Otherwise the last match is returned, or null when aby is null.
+		/// An appointment can have several items. The item whose date.Date equals hotDate is preferred.
+		/// Otherwise the last match is returned, or null when hotAppointment is null.
 		/// </summary>
 		internal AppointmentRenderer GetHotItem()
 		{
@@ -1131,7 +1131,7 @@ namespace Janus.Windows.Schedule
 						foreach (DayColumn item3 in dayColumns)
 						{
 							// The splitter hot zone is the 5 px strip to the left of each column,
-							// from zo down for the column's height.
+							// from headerHeight down for the column's height.
 							empty = new System.Drawing.Rectangle(item3.ColumnBounds.X - 5, headerHeight, 5, item3.ColumnBounds.Height);
 							if (empty.Contains(e.X, e.Y))
 							{
@@ -1187,7 +1187,7 @@ namespace Janus.Windows.Schedule
 						{
 							// Dragging before the anchor selects from the mouse position to the
 							// anchor plus one slot or day, and dragging after it selects from the
-							// anchor to the mouse position plus one. A() runs before and after so
+							// anchor to the mouse position plus one. InvalidateSelectedDays runs before and after so
 							// that both the old and the new ranges are repainted.
 							if (dateTime < selectionStart)
 							{
@@ -1231,8 +1231,9 @@ namespace Janus.Windows.Schedule
 
 		/// <summary>
 		/// Does nothing until the handle exists and the client area has a non-zero size. Outside
-		/// day view, each call moves g by exactly one step whatever the size of delta: a negative
-		/// delta calls g(acm + 1), a positive one calls g(acm - 1).
+		/// day view, each call moves firstVisibleRow by exactly one step whatever the size of delta: a negative
+		/// delta calls SetVerticalScrollValue(firstVisibleRow + 1), a positive one calls
+		/// SetVerticalScrollValue(firstVisibleRow - 1).
 		/// </summary>
 		private void HandleMouseWheel(int delta)
 		{
@@ -1285,9 +1286,9 @@ namespace Janus.Windows.Schedule
 		{
 			dialogKeysMode = true;
 			ownerDropDown.SelectedOwner = CurrentOwner;
-			// When the list would be taller than Height minus afu.Height, it is cut to whole rows
-			// of aar and then gets 2 * gv added. For example, 300 - 40 = 260, 260 - 260 % 18 =
-			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for agw.b.
+			// When the list would be taller than Height minus ownerHeaderBounds.Height, it is cut to whole rows
+			// of rowHeight and then gets 2 * listBorder added. For example, 300 - 40 = 260, 260 - 260 % 18 =
+			// 252, and 252 + 4 = 256, which gives 256 / 18 = 14 rows for ownerDropDown.SetVScrollValues.
 			if (bounds.Height > Height - ownerHeaderBounds.Height)
 			{
 				bounds.Height = Height - ownerHeaderBounds.Height;

@@ -829,8 +829,8 @@ namespace Janus.Windows.Schedule
 
         /// <summary>
         /// Week view is laid out as two columns of three rows. Saturday and Sunday share one row
-        /// cell, each taking half of it. Sunday gets the odd pixel (num9). Example: client height
-        /// 300, not grouped, gives rows of 100, weekend halves of 50 and 50, and num7 = 0 + 1 = 1.
+        /// cell, each taking half of it. Sunday gets the odd pixel (halfRowRemainder). Example: client height
+        /// 300, not grouped, gives rows of 100, weekend halves of 50 and 50, and heightRemainder = 0 + 1 = 1.
         /// </summary>
         private void LayoutWeekView(Graphics graphics) {
             bool disposeGraphics = false;

@@ -307,8 +307,8 @@ namespace Janus.Windows.Schedule
 		{
 			DateTime date;
 
-			// Whole weeks scrolled past the acm origin, in days. AddDays throws when the result
-			// falls outside the DateTime range, and then the label falls back to ze.
+			// Whole weeks scrolled past the firstVisibleRow origin, in days. AddDays throws when the result
+			// falls outside the DateTime range, and then the label falls back to currentDate.
 			int i = (base.verticalScroll.Value - firstVisibleRow) * 7;
 			try
 			{
@@ -449,7 +449,7 @@ namespace Janus.Windows.Schedule
 					if (!CanChangeView())
 						return;
 
-					// The pending abz is released before the date changes.
+					// The pending pressedRenderer is released before the date changes.
 					if (pressedRenderer != null)
 					{
 						pressedRenderer.StopToolTip();
@@ -472,7 +472,7 @@ namespace Janus.Windows.Schedule
 					else
 					{
 						// Number of whole weeks between the old and new date, truncated toward
-						// zero: 15 days forward gives 2, 10 days back gives -1. acm and the scroll
+						// zero: 15 days forward gives 2, 10 days back gives -1. firstVisibleRow and the scroll
 						// value move by the same amount, so the week that DrawDateLabel works out
 						// is kept.
 						int currentViewIndex = (int)((currentDate.Ticks - oldValue.Ticks) / (TimeSpan.TicksPerDay * 7));
@@ -730,7 +730,7 @@ namespace Janus.Windows.Schedule
 						#region -> Actual code
 
 						// Appointments are re-sorted for the target layout before the selected
-						// range is taken from abu.
+						// range is taken from selectionRange.
 						AppointmentDateComparer comparer = new AppointmentDateComparer();
 						appointments.items.Sort(comparer);
 						dt = selectionRange.Start;
@@ -754,7 +754,7 @@ namespace Janus.Windows.Schedule
 						{
 							selectionStart = selectionStart.Add(this.selectionRange.Start.TimeOfDay);
 							caretDate = selectionStart;
-							// In the day layout the selection covers exactly one interval of yy
+							// In the day layout the selection covers exactly one interval of minuteInterval
 							// minutes.
 							this.SetDateRange(new DateRange(startdate, startdate.AddMinutes(minuteInterval)));
 						}
@@ -765,7 +765,7 @@ namespace Janus.Windows.Schedule
 					#region -> Store the HourStart, HourEnd
 					else
 					{
-						// Keeps the first date within the aev to aeu dates before the range is
+						// Keeps the first date within the minDate to maxDate dates before the range is
 						// rebuilt.
 						if (currentDate < minDate.Date)
 							this.currentDate = this.minDate.Date;
@@ -859,8 +859,8 @@ namespace Janus.Windows.Schedule
 			int position;
 			int renderDuration;
 
-			// Slot maths: the count is the ceiling of (duration % yy + minutes) / yy, never below
-			// one, and the first slot is duration / yy. With yy = 30, duration = 75 and minutes =
+			// Slot maths: the count is the ceiling of (duration % minuteInterval + minutes) / minuteInterval, never below
+			// one, and the first slot is duration / minuteInterval. With minuteInterval = 30, duration = 75 and minutes =
 			// 40, the first slot is 2 and (15 + 40) / 30 rounds up to 2 slots. CanOccupie repeats
 			// this calculation, so the two must stay in step.
 			renderDuration = (duration % minuteInterval + minutes) / minuteInterval;
@@ -876,7 +876,7 @@ namespace Janus.Windows.Schedule
 			if (headerControl != null)
 				yStartVal = headerControl.Bottom;
 
-			// Each array in zm is one side-by-side column of slots. If the slots are free here,
+			// Each array in slotColumns is one side-by-side column of slots. If the slots are free here,
 			// the appointment takes them. Otherwise it moves to the next column, and a new column
 			// of the same length is appended when this was the last one.
 			if (CanOccupie(sa, appointment, startDate))
@@ -885,7 +885,7 @@ namespace Janus.Windows.Schedule
 					sa.SetValue(appointment, i);
 
 				appointment.layoutColumn = slotColumns.IndexOf(sa);
-				// Y is the first slot times the row height aar, below the helper control when
+				// Y is the first slot times the row height rowHeight, below the helper control when
 				// there is one, and shifted up by the rows scrolled past.
 				appointment.layoutRow = (position * rowHeight) + yStartVal - (timeRowScroll.GetTopRow() * rowHeight);
 				appointment.layoutRowCount = renderDuration * rowHeight;
@@ -939,12 +939,12 @@ namespace Janus.Windows.Schedule
 			{
 				if (!base.Created)
 					return;
-				// One slot array per column, afx * 24 entries long.
+				// One slot array per column, interval * 24 entries long.
 				int renderDuration = (int)interval * 24;
 				bool hasBottomHidden = false;
 				bool hasTopHidden = false;
 
-				// zn requests a full rebuild of the active appointment arrays. Otherwise the
+				// appointmentsLayoutDirty requests a full rebuild of the active appointment arrays. Otherwise the
 				// current lists are only re-sorted.
 				if (appointmentsLayoutDirty)
 				{
@@ -995,7 +995,7 @@ namespace Janus.Windows.Schedule
 					#region -> Make the appointment ready for drawing
 					foreach (ScheduleAppointment a2 in localDisplayArray)
 					{
-						// When aam is set, appointments lasting 24 hours or more are left out of
+						// When showAllDayArea is set, appointments lasting 24 hours or more are left out of
 						// the timed area.
 						if (showAllDayArea)
 						{
@@ -1088,7 +1088,7 @@ namespace Janus.Windows.Schedule
 				if (hasTopHidden)
 				{
 					// The top arrow uses direction 1 and the bottom arrow -1, both 24 px in from
-					// ach.
+					// dayAreaLeft.
 					this.DrawArrows(dates[0], 1, new Rectangle(dayAreaLeft - 24, headerHeight + 2, 20, 8), HiddenAppointmentMode.Manual);
 				}
 
@@ -1104,7 +1104,7 @@ namespace Janus.Windows.Schedule
 
 				foreach (AppointmentRenderer ua in dayItems)
 				{
-					// Bounds left of ach - 6 are cleared. Those crossing the bottom are clipped,
+					// Bounds left of dayAreaLeft - 6 are cleared. Those crossing the bottom are clipped,
 					// and AppointmentIsBottom is cleared to mark the cut.
 					if (ua.Bounds.Left > dayAreaLeft - 6)
 					{
@@ -1170,7 +1170,7 @@ namespace Janus.Windows.Schedule
 		private int AutoResizeTimeLine(int x, int y)
 		{
 			// Steps down one row plus 4 px at a time until the point no longer falls inside any
-			// appointment in aep.
+			// appointment in monthItems.
 			foreach (AppointmentRenderer item in monthItems)
 			{
 				if (item.Bounds.Contains(x, y))
@@ -1187,7 +1187,7 @@ namespace Janus.Windows.Schedule
 			int dayWidth = headerControl.DayWidth;
 
 			int LeftLimit = 0;
-			// Starts acq day widths left of ach and grows by one day width for every column
+			// Starts firstColumn day widths left of dayAreaLeft and grows by one day width for every column
 			// passed, so it tracks the x of the current column.
 			int totalHeaderWidth = dayAreaLeft - firstColumn * dayWidth;
 
@@ -1337,7 +1337,7 @@ namespace Janus.Windows.Schedule
 
 		#region -> GetNewY method
 		/// <summary>
-		/// Same downward search as AutoResizeTimeLine, but against aeo and testing one pixel below
+		/// Same downward search as AutoResizeTimeLine, but against dayItems and testing one pixel below
 		/// y.
 		/// </summary>
 		private int GetNewY(int x, int y)

@@ -797,7 +797,7 @@ namespace Janus.Windows.Schedule
 			foreach (ScheduleAppointment scheduleappointment in sortedItems)
 			{
 				// An appointment starting before or on the given time's date and ending at or
-				// after it counts, except when akb equals the time and EndTime differs from akd.
+				// after it counts, except when endTime equals the time and EndTime differs from startTime.
 				if (!scheduleappointment.IsRecurring && scheduleappointment.StartTime.Date <= datetime && scheduleappointment.EndTime >= datetime && ((scheduleappointment.Owner == ownerValue || (scheduleappointment.Owner != null && scheduleappointment.Owner.Equals(ownerValue)))) && !(scheduleappointment.endTime == datetime && scheduleappointment.EndTime != scheduleappointment.startTime))
 				{
 					arraylist.Add(scheduleappointment);
@@ -907,7 +907,7 @@ namespace Janus.Windows.Schedule
 			this.NotifyEdit((ScheduleAppointment)null, EditType.Clear);
 		}
 		/// <summary>
-		/// With notifySchedule off, an f value that is already set (zero or more) is kept rather
+		/// With notifySchedule off, a dataRowIndex value that is already set (zero or more) is kept rather
 		/// than replaced by the end position.
 		/// </summary>
 		internal void AddInternal(ScheduleAppointment scheduleappointment)
@@ -1017,9 +1017,9 @@ namespace Janus.Windows.Schedule
 			}
 			if (!notifySchedule || schedule.AcceptAppointment(appointment))
 			{
-				// When b() holds, the pending row edit is committed here on acceptance and
-				// cancelled in the else branch on rejection. In both cases the links to ajb and
-				// ajq are cleared.
+				// When AcceptAppointment holds, the pending row edit is committed here on acceptance and
+				// cancelled in the else branch on rejection. In both cases the links to schedule and
+				// dataRow are cleared.
 				if (appointment.IsEditing)
 				{
 					if (appointment.DataRow is System.ComponentModel.IEditableObject)
@@ -1069,7 +1069,7 @@ namespace Janus.Windows.Schedule
 			}
 		}
 		/// <summary>
-		/// zn is set before Invalidate so that the repaint sees it.
+		/// appointmentsLayoutDirty is set before Invalidate so that the repaint sees it.
 		/// </summary>
 		internal void InvalidateSchedule()
 		{

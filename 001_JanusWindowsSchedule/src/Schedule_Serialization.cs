@@ -156,7 +156,7 @@ namespace Janus.Windows.Schedule
 				else
 				{
 					// When no explicit condition was saved, the first stored filter that reports
-					// itself selected becomes the active filter. If none is selected, aej keeps
+					// itself selected becomes the active filter. If none is selected, filterCondition keeps
 					// its previous value.
 					foreach (ScheduleStoredFilter filter in this.storedFilters)
 					{
@@ -261,7 +261,7 @@ namespace Janus.Windows.Schedule
 		void WriteFilterCondition(JanusLayoutWriter writer)
 		{
 			// Only an explicit ScheduleFilterCondition is written. A selected stored filter held
-			// in aej is restored through its selection state instead.
+			// in filterCondition is restored through its selection state instead.
 			if (this.filterCondition != null && this.filterCondition is ScheduleFilterCondition)
 			{
 				writer.AddValue("FilterCondition", this.filterCondition);
