@@ -18,11 +18,11 @@ trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done' EXIT
 for _ in $(seq 1 200); do grep -q "listening on" "$data/server.log" && break; sleep 0.1; done
 
 if [ ! -f "$data/RealEstate2002.sqlite" ]; then
-  mono 010_PackageSimpleDBInstDemo/src/bin/Debug/net48/Package.SimpleDBInstDemo.exe /quiet /server:127.0.0.1 \
+  mono Package.SimpleDBInstDemo/src/bin/Debug/net48/Package.SimpleDBInstDemo.exe /quiet /server:127.0.0.1 \
     /port:"$port" /user:sa /password:sa || { echo "start-talnevio: the database install failed" >&2; exit 1; }
 fi
 
-csharp -r:016_SRNetworkSetup/src/bin/Debug/net48/SRNetworkSetup.exe -r:System.Windows.Forms -e "
+csharp -r:SRNetworkSetup/src/bin/Debug/net48/SRNetworkSetup.exe -r:System.Windows.Forms -e "
   new SRNetworkSetup.ConfigFunctions().writeXMLFile(\"$data/bin/SRConfig.xml\", \"RealEstate2002\", \"sa\", \"sa\", \"127.0.0.1,$port\");
   new SRNetworkSetup.RegistryFunctions().RegistryWriteKey(\"Database\", \"NetworkServer\", \"$data/bin/\");" >/dev/null
 
@@ -34,7 +34,7 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 # The first start restarts the program (a new TalneVio.exe, in the same process group) once the layout file is
 # made; the stand-in and the display are kept until every process of that group has ended.
-setsid mono 011_TalneVio/src/bin/Debug/net48/TalneVio.exe &
+setsid mono TalneVio/src/bin/Debug/net48/TalneVio.exe &
 group=$!
 wait "$group"
 while kill -0 -- "-$group" 2>/dev/null; do sleep 1; done

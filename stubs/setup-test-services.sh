@@ -25,6 +25,6 @@ if [ -f "$sqlstub_exe" ]; then
   export SQLSTUB2_PORT
 
   # The program's database (RealEstate2002), installed quietly by the installer (010).
-  mono 010_PackageSimpleDBInstDemo/src/bin/Debug/net48/Package.SimpleDBInstDemo.exe /quiet /server:127.0.0.1 \
+  mono Package.SimpleDBInstDemo/src/bin/Debug/net48/Package.SimpleDBInstDemo.exe /quiet /server:127.0.0.1 \
     /port:"$SQLSTUB_PORT" /user:sa /password:sa || echo "setup-test-services: the database install failed" >&2
 fi
