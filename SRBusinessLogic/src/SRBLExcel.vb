@@ -277,13 +277,13 @@ Partial Public Class SRBLExcel
     ''' (27 - 1 = 26, so the quotient is 1 and the remainder 0). 702 gives ZZ. Only one letter is
     ''' built for the quotient, so the valid range is 1 to 702; 0 returns Nothing.
     ''' </summary>
-    Public Function GetExcelColNum(ByVal num As Integer) As String
+    Public Function GetExcelColNum(ByVal columnNumber As Integer) As String
         Dim quotient As Integer
-        If num <> 0 Then
-            num = num - 1
-            Dim remainder As Integer = num Mod 26
+        If columnNumber <> 0 Then
+            columnNumber = columnNumber - 1
+            Dim remainder As Integer = columnNumber Mod 26
 
-            quotient = num \ 26
+            quotient = columnNumber \ 26
             GetExcelColNum = IIf(quotient > 0, Chr(Asc("A") + quotient - 1), "") & Chr(Asc("A") + remainder)
         End If
     End Function

@@ -242,19 +242,19 @@ Partial Public Class ExcelImportForm
     ''' then walk back along the real path, for example from 6 straight to 0. Going back does not
     ''' overwrite these Tags.
     ''' </summary>
-    Private Sub SetTab(ByVal num As Integer, ByVal movingforward As Boolean)
+    Private Sub SetTab(ByVal pageIndex As Integer, ByVal movingforward As Boolean)
 
         ' A failed ValidateTab returns the current tab, and this early exit makes that a no-op:
         ' InitializeTab is not rerun.
-        If Me.tabWizard.SelectedIndex = num Then
+        If Me.tabWizard.SelectedIndex = pageIndex Then
             Exit Sub
         End If
 
         If movingforward Then
-            Me.tabWizard.TabPages.Item(num).Tag = Me.tabWizard.SelectedIndex
+            Me.tabWizard.TabPages.Item(pageIndex).Tag = Me.tabWizard.SelectedIndex
         End If
 
-        Me.tabWizard.SelectedIndex = num
+        Me.tabWizard.SelectedIndex = pageIndex
 
         If Me.tabWizard.SelectedIndex = 0 Then
             Me.cmdPrevious.Enabled = False
@@ -272,20 +272,20 @@ Partial Public Class ExcelImportForm
 
         ' This runs after the Previous/Next state is set, so tabs 8 and 9 can disable those
         ' buttons again.
-        Call InitializeTab(num)
+        Call InitializeTab(pageIndex)
 
     End Sub
 
-    Private Sub InitializeTab(ByVal num As Integer)
+    Private Sub InitializeTab(ByVal pageIndex As Integer)
         Try
-            Select Case num
+            Select Case pageIndex
                 Case 5
                     Me.cmdNext.Text = "Import..."
                 Case Else
                     Me.cmdNext.Text = "Next>>"
             End Select
 
-            Select Case num
+            Select Case pageIndex
                 Case 3
                     If procmode = eProcessingMode.eImporting Then
                         Try
@@ -421,13 +421,13 @@ Partial Public Class ExcelImportForm
     End Sub
 
     ''' <summary>
-    ''' Returns the tab to show next. On failed validation it returns num unchanged. When msg is
+    ''' Returns the tab to show next. On failed validation it returns pageIndex unchanged. When msg is
     ''' False, no warning is shown and focus is not moved.
     ''' </summary>
-    Private Function ValidateTab(ByVal num As Integer, Optional ByVal msg As Boolean = True) As Integer
-        Dim nexttabnum As Integer = num
+    Private Function ValidateTab(ByVal pageIndex As Integer, Optional ByVal msg As Boolean = True) As Integer
+        Dim nexttabnum As Integer = pageIndex
 
-        Select Case num
+        Select Case pageIndex
             Case 0
                 If Me.optImportNewBatch.Checked Then
                     nexttabnum = 1
@@ -511,7 +511,7 @@ Partial Public Class ExcelImportForm
         End Select
 
         ' Any tab without its own routing advances by one.
-        If nexttabnum = num Then
+        If nexttabnum = pageIndex Then
             nexttabnum += 1
         End If
 

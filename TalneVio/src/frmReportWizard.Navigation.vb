@@ -185,18 +185,18 @@ Partial Public Class frmReportWizard
         End If
     End Sub
 
-    Private Sub SetTab(ByVal num As eReportTabs)
+    Private Sub SetTab(ByVal reportTab As eReportTabs)
         ' sets current tab to next tab
         ' detects if enabled
         ' sets focus on tab name
         On Error Resume Next
         ' PreviousTab is read before SelectedIndex changes, so it holds the tab being left.
         PreviousTab = uiTabReportControl.SelectedTab.Index
-        uiTabReportControl.SelectedIndex = num
+        uiTabReportControl.SelectedIndex = reportTab
         uiTabReportControl.Focus()
 
         'Next & Finish Buttons
-        If num = eReportTabs.ePrint Then
+        If reportTab = eReportTabs.ePrint Then
             cmdFinish.Visible = False
             cmdNext.Text = "Finish"
         Else
@@ -209,21 +209,21 @@ Partial Public Class frmReportWizard
         If Len(myReportCriteria.TabSet) > 0 Then
             ' arrTabs must already be split from TabSet. With a tab set, only the first listed tab
             ' disables Previous.
-            If num = arrTabs(0) Then
+            If reportTab = arrTabs(0) Then
                 cmdPrevious.Enabled = False
             Else
                 cmdPrevious.Enabled = True
             End If
         Else
-            If num = eReportTabs.eCriteriaPropType Then
+            If reportTab = eReportTabs.eCriteriaPropType Then
                 cmdPrevious.Enabled = False
-            ElseIf num = eReportTabs.eBrochure And myReportCriteria.reportMode = eReportMode.ePropertyWithPerformance Then
+            ElseIf reportTab = eReportTabs.eBrochure And myReportCriteria.reportMode = eReportMode.ePropertyWithPerformance Then
                 cmdPrevious.Enabled = False
             ElseIf HoldReportType = eReportType.eIndividualWithPhotos Or myReportCriteria.reportType = eReportType.eCoverPresentation Then
                 ' For photo and cover reports, Previous is enabled only on Finish and only when
                 ' photos exist, since that is the one case where DeterminePreviousTab returns
                 ' Photos.
-                If grdPhotos.RowCount <> 0 And num = eReportTabs.ePrint Then
+                If grdPhotos.RowCount <> 0 And reportTab = eReportTabs.ePrint Then
                     cmdPrevious.Enabled = True
                 Else
                     cmdPrevious.Enabled = False
