@@ -759,13 +759,13 @@ namespace Janus.Windows.Schedule.Design
 			this.grid.ViewForeColor = System.Drawing.SystemColors.WindowText;
 			this.grid.PropertyValueChanged += new System.Windows.Forms.PropertyValueChangedEventHandler(this.OnPropertyValueChanged);
 			// 
-			// JNSC
+			// CollectionEditorPage
 			// 
 			this.Controls.Add(this.grid);
 			this.Controls.Add(this.splitter);
 			this.Controls.Add(this.list);
 			this.Controls.Add(this.toolBar1);
-			this.Name = "JNSC";
+			this.Name = "CollectionEditorPage";
 			this.Size = new System.Drawing.Size(496, 408);
 			this.ResumeLayout(false);
 

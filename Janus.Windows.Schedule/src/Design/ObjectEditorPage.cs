@@ -88,10 +88,10 @@ namespace Janus.Windows.Schedule.Design
 			this.grid.ViewBackColor = System.Drawing.SystemColors.Window;
 			this.grid.ViewForeColor = System.Drawing.SystemColors.WindowText;
 			// 
-			// JNSI
+			// ObjectEditorPage
 			// 
 			this.Controls.AddRange(new Control[]{this.grid,this.toolbar});
-			this.Name = "JNSI";
+			this.Name = "ObjectEditorPage";
 			this.Size = new System.Drawing.Size( 456, 392 );
 			this.ResumeLayout( false );
 		}

@@ -129,7 +129,7 @@ namespace Janus.Windows.Schedule.Design
 			this.images.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject( "images.ImageStream" )));
 			this.images.TransparentColor = System.Drawing.Color.Transparent;
 			// 
-			// JNSJ
+			// ScheduleEditorDialog
 			// 
 			this.AutoScaleBaseSize = new System.Drawing.Size( 5, 14 );
 			this.CancelButton = this.Cancel;
@@ -137,7 +137,7 @@ namespace Janus.Windows.Schedule.Design
 			this.Controls.AddRange( new Control[] {this.tabs,this.panel1} );
 			this.DockPadding.All = 4;
 			this.Font = new System.Drawing.Font( "Microsoft Sans Serif", 8.25f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, 0 );
-			this.Name = "JNSJ";
+			this.Name = "ScheduleEditorDialog";
 			this.panel1.ResumeLayout( false );
 			this.tabs.ResumeLayout( false );
 			this.ResumeLayout( false );
