@@ -1375,12 +1375,12 @@ namespace Janus.Windows.Schedule
 			int count = 1;
 			Rectangle r;
 			//Print the Header
-			foreach(DayHeader hap in schedule.DayViewHeaders.DateHeaders)
+			foreach(DayHeader header in schedule.DayViewHeaders.DateHeaders)
 			{
 				if(count == dayCount)
 					eachWidth += hackRemainder;
 				r = new Rectangle(tPos, top, eachWidth, this.rowHeight);
-				DrawStringRect(g, r, hap.GetText());
+				DrawStringRect(g, r, header.GetText());
 				tPos += eachWidth;
 				if(!schedule.GroupsByOwner() && (schedule.HeaderAppearance != Appearance.Normal) && (count != dayCount))
 					g.DrawLine(Pens.Black, r.Right, r.Bottom + 1, r.Right, this.timeNavigatorTop - 2);
@@ -1396,12 +1396,12 @@ namespace Janus.Windows.Schedule
 				hackRemainder = (printBounds.Right - (eachWidth*dayCount + timeNavigatorLeft - 5))+1;
 				tPos = timeNavigatorLeft - 5;
 				top += rowHeight;
-				foreach(DayHeader hap in schedule.DayViewHeaders.OwnerHeaders)
+				foreach(DayHeader header in schedule.DayViewHeaders.OwnerHeaders)
 				{
 					if(count == dayCount)
 						eachWidth += hackRemainder;
 					r = new Rectangle(tPos, top, eachWidth, rowHeight);
-					DrawStringRect(g, r, hap.GetText());
+					DrawStringRect(g, r, header.GetText());
 					tPos += eachWidth;
 					if((schedule.HeaderAppearance != Appearance.Normal) && (count != dayCount))
 						g.DrawLine(Pens.Black, r.Right, r.Bottom + 1, r.Right, this.timeNavigatorTop - 2);
@@ -1412,25 +1412,25 @@ namespace Janus.Windows.Schedule
 				g.DrawLine(Pens.Black, timeNavigatorLeft - 5, top, timeNavigatorLeft-5, this.timeNavigatorTop);
 		}
 		/// <summary>
-		/// Single-day header across the full width. hap is used without a null check, so
+		/// Single-day header across the full width. header is used without a null check, so
 		/// schedule.DayViewHeaders must contain a header for day.
 		/// </summary>
 		private void DrawHeaderAppointmentDay(Graphics g, int top, DateTime day)
 		{
 			int fullWidth = this.printBounds.Right - timeNavigatorLeft + 5;
 			int fullLeft = timeNavigatorLeft - 5;
-			DayViewHeaderArea aed = this.schedule.DayViewHeaders;
-			DayHeader hap = this.GetDateHeader(aed, day.Date);
+			DayViewHeaderArea headers = this.schedule.DayViewHeaders;
+			DayHeader header = this.GetDateHeader(headers, day.Date);
 			Rectangle r = new Rectangle(fullLeft, top, fullWidth, rowHeight);
-			this.DrawStringRect(g, r, hap.GetDate().Date.ToLongDateString());
+			this.DrawStringRect(g, r, header.GetDate().Date.ToLongDateString());
 			if(schedule.GroupsByOwner() && schedule.ShowOwnersHeader)
 			{
 				fullWidth = this.printBounds.Right - timeNavigatorLeft + 5;
 				fullLeft = timeNavigatorLeft - 5;
 				top += rowHeight;
-				hap = this.GetOwnerHeader(aed, day.Date);
+				header = this.GetOwnerHeader(headers, day.Date);
 				r = new Rectangle(fullLeft, top, fullWidth, rowHeight);
-				DrawStringRect(g, r, hap.GetText());
+				DrawStringRect(g, r, header.GetText());
 			}
 			if(!grayShading)
 				g.DrawLine(Pens.Black, timeNavigatorLeft - 5, top, timeNavigatorLeft-5, this.timeNavigatorTop);
