@@ -178,8 +178,11 @@ Public Class frmAdminTeamSettings
 
         objDT = Nothing
         Dim str As String = FenriLio.Functions.App.GetAppPath() & "TalneVio.exe"
-        ' The new instance gets the user ID and decrypted password so it starts as the same user.
-        Process.Start(str, "0 " & FenriLio.PublicVariables.CurrentUserID & " " & strPass & " 0")
+        ' The new instance gets the user ID, and the decrypted password in its environment, so it starts as the same user.
+        Dim restart As New ProcessStartInfo(str, "0 " & FenriLio.PublicVariables.CurrentUserID & " """" 0")
+        restart.UseShellExecute = False
+        restart.EnvironmentVariables("TALNEVIO_PASSWORD") = strPass
+        Process.Start(restart)
         TalneVioApp.MainForm.Close()
 
         'Closing this application and starting a new one.

@@ -151,10 +151,13 @@ Public Class StartTests
     ' The start as the README's command makes it: the settings written by the program's own writers
     ' (SRConfig.xml in the data folder, the registry's NetworkServer), TalneVio.exe started by mono
     ' with the login the first start hands on to its restart; the main window is titled with the
-    ' user's name, the demo's edition (Basic) and (Demo).
+    ' user's name, the demo's edition (Basic) and (Demo). Without a layout file the program restarts to write it; the
+    ' restart gets the password in its environment, so no command line shows it.
     <Fact>
     Public Sub TheStartOpensTheMainWindowTitledWithTheUserAndDemo()
         FreshDatabase()
+        Dim layouts As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppSettings")
+        If Directory.Exists(layouts) Then Directory.Delete(layouts, True)
         Dim login As String = "a" & New Random().Next(100000, 999999)
         CreateFirstUser(New List(Of String), login)
         Call (New SRBusinessLogic.SRBLUserSecurity).DeleteSession(FenriLio.PublicVariables.sessionID)
@@ -166,6 +169,7 @@ Public Class StartTests
         reg.RegistryWriteKey("Database", "NetworkServer", folder, False)
         Dim start As New ProcessStartInfo("mono", String.Format("""{0}"" 0 {1} secret 0 0 1", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TalneVio.exe"), login)) With {.UseShellExecute = False}
         Dim names As New List(Of String)
+        Dim restarts As New List(Of String)
         Try
             Process.Start(start).Dispose()
             Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
@@ -173,9 +177,10 @@ Public Class StartTests
                 Threading.Thread.Sleep(500)
                 names.Clear()
                 WindowNames(display, XDefaultRootWindow(display), names)
-                If names.Any(Function(n) n.StartsWith("TalneVio - ")) Then Exit For
+                If names.Any(Function(n) n.StartsWith("TalneVio - ")) AndAlso CommandLines(login).Values.Any(Function(c) c.EndsWith(ChrW(0) & "2" & ChrW(0))) Then Exit For
             Next
             XCloseDisplay(display)
+            restarts.AddRange(CommandLines(login).Values.Where(Function(c) c.EndsWith(ChrW(0) & "2" & ChrW(0))))
         Finally
             If before IsNot Nothing Then
                 reg.RegistryWriteKey("Database", "NetworkServer", CStr(before), False)
@@ -183,13 +188,27 @@ Public Class StartTests
                 Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\TalneVio LLC\TalneVio\Database", True).DeleteValue("NetworkServer")
             End If
             ' The program (and its restart) by the login it was started with.
-            For Each p As Process In Process.GetProcesses()
+            For Each id As Integer In CommandLines(login).Keys
                 Try
-                    If File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(login & ChrW(0) & "secret") Then p.Kill()
+                    Process.GetProcessById(id).Kill()
                 Catch
                 End Try
             Next
         End Try
         Assert.Contains("TalneVio - Ann Baker - Basic Edition (Demo)", names)
+        Assert.DoesNotContain("secret", Assert.Single(restarts))
     End Sub
+
+    ' The command lines (arguments NUL-separated) of the processes started with the login, by process ID.
+    Private Shared Function CommandLines(ByVal login As String) As Dictionary(Of Integer, String)
+        Dim found As New Dictionary(Of Integer, String)
+        For Each folder As String In Directory.GetDirectories("/proc")
+            Try
+                Dim commandLine As String = File.ReadAllText(folder & "/cmdline")
+                If commandLine.Contains(ChrW(0) & login & ChrW(0)) Then found.Add(CInt(Path.GetFileName(folder)), commandLine)
+            Catch
+            End Try
+        Next
+        Return found
+    End Function
 End Class
