@@ -544,7 +544,7 @@ namespace Janus.Windows.TimeLine
 						{
 							if ( date.Month == 1 )
 							{
-								return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year - 1, date.Month ) * 3600 * 24;
+								return CultureInfo.CurrentCulture.Calendar.GetDaysInMonth( date.Year - 1, 12 ) * 3600 * 24;
 							}
 							else
 							{
@@ -560,7 +560,7 @@ namespace Janus.Windows.TimeLine
 					case TimeLineInterval.Day:
 						return 3600 * 24;
 					case TimeLineInterval.Hour:
-						return 1440;
+						return 3600;
 					case TimeLineInterval.Minute:
 						return 60;
 					default:

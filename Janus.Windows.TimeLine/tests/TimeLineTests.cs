@@ -356,6 +356,22 @@ public class TimeLineTests : IDisposable
         Assert.Same(plan, timeLine.SelectedItems["plan"]);
     }
 
+    // Alt+Right widens the selected range by one interval of the focused upper tier; only the
+    // tier's focus and the range anchor are set by reflection, as no public member sets them.
+    [Fact]
+    public void AltRightOnAnHourUpperTierWidensTheRangeByAnHour()
+    {
+        timeLine.BottomTier.Interval = TimeLineInterval.Minute;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Hour;
+        DateTime nine = day.AddHours(9);
+        timeLine.SelectedRange = new DateRange(nine, nine.AddHours(1));
+        FieldInfo zone = typeof(TimeLine).GetField("focusZone", BindingFlags.NonPublic | BindingFlags.Instance);
+        zone.SetValue(timeLine, Enum.Parse(zone.FieldType, "MiddleTierScale"));
+        typeof(TimeLine).GetField("rangeAnchor", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(timeLine, nine);
+        Assert.True(Key(Keys.Alt | Keys.Right));
+        Assert.Equal(nine.AddHours(2), timeLine.SelectedRange.End);
+    }
+
     [Fact]
     public void CurrentLayoutIsDirtyOnceTheTimeLineChanges()
     {
