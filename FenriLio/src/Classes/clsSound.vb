@@ -8,6 +8,8 @@ Namespace Classes
 		Private Shared WavName As String
 		' the wave file best is read into byte array at creation...to make it easy to distribute      
 		Private Shared WavFile() As Byte 
+		' pins WavFile while an asynchronous sound may still read it, until the next Play or StopPlay
+		Private Shared WavPin As System.Runtime.InteropServices.GCHandle
 
 
 		'Play the loaded or byte array sound
@@ -28,9 +30,13 @@ Namespace Classes
 			Dim r As Integer
 
 			' SND_MEMORY makes PlaySound treat the bytes as the wave image rather than a file
-			' name. SND_ASYNC returns at once. The result code is ignored, so Play always returns
-			' True.
-			r = PlaySound(WavFile, System.IntPtr.Zero, SND_ASYNC Or SND_MEMORY)
+			' name. SND_ASYNC returns at once, and the sound goes on reading the bytes, so they stay
+			' pinned until the next Play or StopPlay. The result code is ignored, so Play always
+			' returns True.
+			Dim oldPin As System.Runtime.InteropServices.GCHandle = WavPin
+			WavPin = System.Runtime.InteropServices.GCHandle.Alloc(WavFile, System.Runtime.InteropServices.GCHandleType.Pinned)
+			r = PlaySound(WavPin.AddrOfPinnedObject(), System.IntPtr.Zero, SND_ASYNC Or SND_MEMORY)
+			If oldPin.IsAllocated Then oldPin.Free()
 			Play = True
 		End Function
 
@@ -42,6 +48,7 @@ Namespace Classes
 
 			' A null sound with SND_PURGE stops whatever PlaySound is currently playing.
 			r = PlaySound(System.IntPtr.Zero, System.IntPtr.Zero, SND_PURGE)
+			If WavPin.IsAllocated Then WavPin.Free()
 		End Sub
 
 		Public Enum eSounds
