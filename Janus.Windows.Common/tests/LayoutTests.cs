@@ -1,6 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.Drawing;
 using System.IO;
+using System.Runtime.Serialization.Formatters.Binary;
+using System.Windows.Forms;
 using System.Xml;
 using Janus.Windows.Common;
 using Janus.Windows.Common.Layouts;
@@ -161,6 +164,23 @@ namespace Janus.Windows.Common.Tests
             merger.CreateIncrementalLayout(increment, parent, child);
             merger.MergeLayouts(merged, parent, increment);
             Assert.Equal(child.LayoutString, merged.LayoutString);
+        }
+
+        // An 8x8 monochrome .cur file, so the Cursor has no name and is written as serialized data.
+        const string CursorFile = "AAACAAEACAgAAAAAAABwAAAAFgAAACgAAAAIAAAAEAAAAAEAAQAAAAAAQAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAA////AAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAAA=";
+
+        [Fact]
+        public void SerializedDataReadsBackOnlyForTheTypesTheWriterStores()
+        {
+            Cursor cursor = new Cursor(new MemoryStream(Convert.FromBase64String(CursorFile)));
+            JanusLayoutReader reader = JanusLayoutReader.FromString(Write("Cursor", cursor));
+            Assert.IsType<Cursor>(reader.GetValue("Cursor", typeof(Cursor)));
+
+            // A list, which the writer never stores as serialized data, comes back as the text.
+            MemoryStream stream = new MemoryStream();
+            new BinaryFormatter().Serialize(stream, new List<string> { "a" });
+            string text = Convert.ToBase64String(stream.ToArray());
+            Assert.Equal(text, PropertyValue.ConvertValue(text, typeof(List<string>)));
         }
     }
 }

@@ -922,6 +922,7 @@ namespace Janus.Windows.Common.Layouts
             {
                 permission.Assert();
                 BinaryFormatter bf = new BinaryFormatter();
+                bf.Binder = new SerializedValueBinder();
                 byte[] temp = Convert.FromBase64String(value);
                 MemoryStream ImageStream = new MemoryStream(temp);
                 object parsedValue = bf.Deserialize(ImageStream);
@@ -933,6 +934,28 @@ namespace Janus.Windows.Common.Layouts
             catch
             {
                 return value;
+            }
+        }
+
+        /// <summary>
+        /// Admits only the types a layout holds as serialized data: a custom Cursor, which Serialize writes
+        /// through the BinaryFormatter, and the images and icons GetImage and GetIcon fall back to. Any other
+        /// type is refused, so ParseValue returns the text.
+        /// </summary>
+        private sealed class SerializedValueBinder : SerializationBinder
+        {
+            private static readonly Type[] admittedTypes = { typeof(Bitmap), typeof(System.Drawing.Icon), typeof(Size), typeof(System.Windows.Forms.Cursor) };
+
+            public override Type BindToType(string assemblyName, string typeName)
+            {
+                foreach (Type type in admittedTypes)
+                {
+                    if (type.FullName == typeName)
+                    {
+                        return type;
+                    }
+                }
+                throw new SerializationException(typeName);
             }
         }
     }
