@@ -31,13 +31,12 @@ Namespace Classes
 
 			' SND_MEMORY makes PlaySound treat the bytes as the wave image rather than a file
 			' name. SND_ASYNC returns at once, and the sound goes on reading the bytes, so they stay
-			' pinned until the next Play or StopPlay. The result code is ignored, so Play always
-			' returns True.
+			' pinned until the next Play or StopPlay. Play returns whether PlaySound started the sound.
 			Dim oldPin As System.Runtime.InteropServices.GCHandle = WavPin
 			WavPin = System.Runtime.InteropServices.GCHandle.Alloc(WavFile, System.Runtime.InteropServices.GCHandleType.Pinned)
 			r = PlaySound(WavPin.AddrOfPinnedObject(), System.IntPtr.Zero, SND_ASYNC Or SND_MEMORY)
 			If oldPin.IsAllocated Then oldPin.Free()
-			Play = True
+			Play = r <> 0
 		End Function
 
 		'Stop playing the sound
