@@ -1263,11 +1263,13 @@ namespace Janus.Windows.Schedule
 						appointmentsLayoutDirty = true;
 						fullLayoutPending = true;
 						SetDate(currentDate);
+						updatingDates = false;
 						return;
 					}
 
 					RebuildWeeks();
 					RefreshScrollRange();
+					updatingDates = false;
 					return;
 				}
 
