@@ -1324,7 +1324,10 @@ namespace Janus.Windows.Schedule
 		{
 			if (GetAppointmentEditor() != null)
 			{
-				CancelAppointmentEditor(GetAppointmentEditor().solteza_Appointment);
+				if (cancel)
+					CancelAppointmentEditor(GetAppointmentEditor().solteza_Appointment);
+				else
+					CommitAppointmentEditor();
 			}
 		}
 

@@ -519,5 +519,19 @@ namespace Janus.Windows.Schedule.Tests
             schedule.Dates.Add(Day(20));
             Assert.True(changes > 0);
         }
+
+        [Fact]
+        public void EndEditWithoutCancelKeepsTheTypedText()
+        {
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "Old");
+            schedule.Appointments.Add(a);
+            // No layout of this control makes appointment boxes yet, so the editor opens on one made here.
+            Type rendererType = typeof(Schedule).Assembly.GetType("Janus.Windows.Schedule.AppointmentRenderer");
+            object renderer = Activator.CreateInstance(rendererType, Private, null,
+                new object[] { a, 20, 2, false, ScheduleView.DayView, Day(4), schedule }, null);
+            typeof(Schedule).GetMethod("OpenAppointmentEditor", Private).Invoke(schedule, new object[] { renderer, "New" });
+            schedule.EndEdit(false);
+            Assert.Equal("New", a.Text);
+        }
     }
 }
