@@ -872,6 +872,11 @@ namespace Janus.Windows.Schedule
 
 			position = duration / minuteInterval;
 
+			// Clamped to the end of the array as in CanOccupie, so an appointment running past the
+			// day takes only the slots that exist.
+			if (renderDuration + position > sa.Length)
+				renderDuration = sa.Length - position;
+
 			int yStartVal = headerHeight;
 			if (headerControl != null)
 				yStartVal = headerControl.Bottom;

@@ -533,5 +533,14 @@ namespace Janus.Windows.Schedule.Tests
             schedule.EndEdit(false);
             Assert.Equal("New", a.Text);
         }
+
+        [Fact]
+        public void AppointmentRunningPastTheDayFitsTheDayLayout()
+        {
+            // Nothing public runs the day view's slot placement yet; it is called as the layout calls it.
+            ScheduleAppointment a = new ScheduleAppointment(Day(4), Day(6), "Two days");
+            ScheduleAppointment[] slots = new ScheduleAppointment[48];
+            typeof(Schedule).GetMethod("DrawViewableAppointments", Private).Invoke(schedule, new object[] { slots, a, Day(4), null });
+        }
     }
 }
