@@ -859,18 +859,18 @@ namespace Janus.Windows.Schedule
 			int position;
 			int renderDuration;
 
-			// Slot maths: the count is the ceiling of (duration % minuteInterval + minutes) / minuteInterval, never below
-			// one, and the first slot is duration / minuteInterval. With minuteInterval = 30, duration = 75 and minutes =
-			// 40, the first slot is 2 and (15 + 40) / 30 rounds up to 2 slots. CanOccupie repeats
+			// Slot maths: the count is the ceiling of (minutes % minuteInterval + duration) / minuteInterval, never below
+			// one, and the first slot is minutes / minuteInterval. With minuteInterval = 30, minutes = 40 and duration =
+			// 75, the first slot is 1 and (10 + 75) / 30 rounds up to 3 slots. CanOccupie repeats
 			// this calculation, so the two must stay in step.
-			renderDuration = (duration % minuteInterval + minutes) / minuteInterval;
-			if ((duration % minuteInterval + minutes) % minuteInterval != 0)
+			renderDuration = (minutes % minuteInterval + duration) / minuteInterval;
+			if ((minutes % minuteInterval + duration) % minuteInterval != 0)
 				renderDuration++;
 
 			if (renderDuration == 0)
 				renderDuration++;
 
-			position = duration / minuteInterval;
+			position = minutes / minuteInterval;
 
 			// Clamped to the end of the array as in CanOccupie, so an appointment running past the
 			// day takes only the slots that exist.
@@ -1262,14 +1262,14 @@ namespace Janus.Windows.Schedule
 			int renderDuration;
 			int position;
 
-			renderDuration = (duration % minuteInterval + minutes) / minuteInterval;
-			if ((duration % minuteInterval + minutes) % minuteInterval != 0)
+			renderDuration = (minutes % minuteInterval + duration) / minuteInterval;
+			if ((minutes % minuteInterval + duration) % minuteInterval != 0)
 				renderDuration++;
 
 			if (renderDuration == 0)
 				renderDuration++;
 
-			position = duration / minuteInterval;
+			position = minutes / minuteInterval;
 
 			// Clamps the slot count to the end of the array, so an appointment running past the
 			// day only checks the slots that exist.

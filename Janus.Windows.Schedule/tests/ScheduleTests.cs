@@ -542,5 +542,19 @@ namespace Janus.Windows.Schedule.Tests
             ScheduleAppointment[] slots = new ScheduleAppointment[48];
             typeof(Schedule).GetMethod("DrawViewableAppointments", Private).Invoke(schedule, new object[] { slots, a, Day(4), null });
         }
+
+        [Fact]
+        public void DayLayoutPutsAnAppointmentInTheSlotsOfItsTime()
+        {
+            // 09:00 to 10:00 in 30-minute slots takes slots 18 and 19, and a 01:00 appointment in slot 2
+            // is not in its way.
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            ScheduleAppointment[] slots = new ScheduleAppointment[48];
+            typeof(Schedule).GetMethod("DrawViewableAppointments", Private).Invoke(schedule, new object[] { slots, a, Day(4), null });
+            Assert.Equal(new[] { 18, 19 }, Enumerable.Range(0, 48).Where(i => slots[i] == a).ToArray());
+            ScheduleAppointment[] early = new ScheduleAppointment[48];
+            early[2] = new ScheduleAppointment(Day(4).AddHours(1), Day(4).AddHours(1.5), "B");
+            Assert.True((bool)typeof(Schedule).GetMethod("CanOccupie", Private).Invoke(schedule, new object[] { early, a, Day(4) }));
+        }
     }
 }
