@@ -527,9 +527,9 @@ namespace Janus.Windows.Schedule
                 this.Update(null);
 
                 dt = this.GetDateAt (this.GetViewRight() - 1, scale.PartitionRectangle.Top);
-                // When the re-read date is not later than caretDate's date, caretDate itself is returned. The
+                // When the re-read date is not earlier than caretDate's date, caretDate itself is returned. The
                 // caller then gets a zero delta and nothing moves.
-                if (dt > this.caretDate.Date)
+                if (dt < this.caretDate.Date)
                     return dt;
                 else
                     return this.caretDate;
