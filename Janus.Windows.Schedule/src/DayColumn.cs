@@ -47,7 +47,7 @@ namespace Janus.Windows.Schedule
 		internal Rectangle PartitionRectangle { get { return this.solteza_vBounds; } }
 
 		/// <summary>The position its collection gave it when it was added.</summary>
-		internal int GetIndex() { return this.solteza_width; }
+		internal int GetIndex() { return this.solteza_index; }
 
 		internal bool IsInRange() { return this.solteza_Enabled; }
 		internal void SetInRange(bool inRange) { this.solteza_Enabled = inRange; }

@@ -18,8 +18,8 @@ namespace Janus.Windows.Schedule
 
 		public void Add(DayColumn time)
 		{
-			// The item's width is overwritten with its position in the list when it is added.
-			time._Width = list.Count ;
+			// The item's index is its position in the list when it is added.
+			time._Index = list.Count ;
 			this.list.Add(time) ;
 		}
 		public void _Clear()
