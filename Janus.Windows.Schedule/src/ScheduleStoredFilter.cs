@@ -191,7 +191,7 @@ namespace Janus.Windows.Schedule
 			{
 				// A condition can belong to only one object; assigning it to a second owner throws
 				// before any state changes.
-				if (value != null && value.owner != null)
+				if (value != null && value.owner != null && value.owner != this)
 				{
 					throw new InvalidOperationException("The filter condition is already owned by another object.\nTo assign the same filter condition to multiple objects, create a new instance for each object and assign the same filter condition to the Root instance of each filter condition");
 				}

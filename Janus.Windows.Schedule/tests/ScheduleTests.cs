@@ -558,3 +558,20 @@ namespace Janus.Windows.Schedule.Tests
         }
     }
 }
+
+namespace Janus.Windows.Schedule.Tests
+{
+    // Day ranges, field binding and stored filters of the Schedule.
+    public class ScheduleRangeAndFilterTests
+    {
+        [Fact]
+        public void StoredFilterTakesItsOwnConditionAgain()
+        {
+            ScheduleStoredFilter filter = new ScheduleStoredFilter();
+            ScheduleFilterCondition condition = new ScheduleFilterCondition();
+            filter.FilterCondition = condition;
+            filter.FilterCondition = condition;
+            Assert.Same(condition, filter.FilterCondition);
+        }
+    }
+}
