@@ -718,8 +718,8 @@ namespace Janus.Windows.Schedule
 					}
 					arraylist.Add(scheduleappointment);
 				}
-				// The scan stops at the first entry whose end date falls past the range.
-				if (scheduleappointment.EndTime.Date > daterange.End)
+				// The scan stops at the first entry whose start date falls past the range.
+				if (scheduleappointment.StartTime.Date > daterange.End)
 				{
 					break;
 				}

@@ -573,5 +573,22 @@ namespace Janus.Windows.Schedule.Tests
             filter.FilterCondition = condition;
             Assert.Same(condition, filter.FilterCondition);
         }
+
+        [Fact]
+        public void DateLookupGoesOnPastALongerAppointment()
+        {
+            // The lookup the Calendar bolds its days from: an appointment that starts first and ends
+            // after the range does not hide the ones that start after it inside the range.
+            DateTime day = new DateTime(2024, 3, 4);
+            using (Schedule schedule = new Schedule())
+            {
+                schedule.Appointments.Add(new ScheduleAppointment(day.AddHours(9), day.AddDays(30), "Long"));
+                schedule.Appointments.Add(new ScheduleAppointment(day.AddDays(2).AddHours(9), day.AddDays(2).AddHours(10), "Short"));
+                var lookup = typeof(ScheduleAppointmentCollection).GetMethod("GetAppointmentsByDate",
+                    System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+                var found = (System.Collections.ArrayList)lookup.Invoke(schedule.Appointments, new object[] { new DateRange(day, day.AddDays(7)) });
+                Assert.Equal(new[] { "Long", "Short" }, found.Cast<ScheduleAppointment>().Select(a => a.Text).ToArray());
+            }
+        }
     }
 }
