@@ -185,15 +185,15 @@ namespace Janus.Windows.Schedule
 					// to "Begin" moves the key from "Start" to "Begin". A custom key is kept.
 					if (key == dataMember)
 						key = "";
+					this.dataMember = value;
+					if (key == "")
+						key = dataMember;
 					if (this.Schedule != null)
 					{
 						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.ReferenceColumnOf(this))
 							this.Schedule.ResetFilterCondition();
 						this.Schedule.RebindFields();
 					}
-					this.dataMember = value;
-					if (key == "")
-						key = dataMember;
 				}
 			}
 		}
