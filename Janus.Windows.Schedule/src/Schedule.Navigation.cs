@@ -89,7 +89,7 @@ namespace Janus.Windows.Schedule
                                 }
                                 else
                                 {
-                                    this.SelectRange(new DateRange(headerDate, this.selectionStart.AddMinutes((double)this.minuteInterval)));
+                                    this.SelectRange(new DateRange(headerDate, this.selectionStart.Date.AddDays(1.0)));
                                 }
                                 this.InvalidateSelection();
                             }
