@@ -893,16 +893,19 @@ namespace Janus.Windows.Schedule
 		}
 		public void Clear()
 		{
-			// As in DetachAll, i never moves from 0. The loop ends only when each Remove call
-			// really takes the first entry out of items.
+			// Each Remove call takes the entry at i out of items; i moves on only past an entry that
+			// a RemovingAppointment handler kept, which stays in both lists.
 			this.isClearing = true;
 			for (int i = 0; i < items.Count; i--, i++)
 			{
 				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
 				this.Remove(scheduleappointment);
+				if (items.Contains(scheduleappointment))
+					i++;
 			}
 			this.isClearing = false;
-			sortedItems.Clear();
+			if (items.Count == 0)
+				sortedItems.Clear();
 			this.InvalidateSchedule();
 			this.NotifyEdit((ScheduleAppointment)null, EditType.Clear);
 		}

@@ -575,6 +575,25 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void ClearKeepsTheAppointmentRemovingAppointmentKeeps()
+        {
+            // A handler that keeps an appointment once: Clear asked again and again until it was let
+            // go (a handler that always keeps one hung Clear).
+            DateTime day = new DateTime(2024, 3, 4);
+            using (Schedule schedule = new Schedule())
+            {
+                ScheduleAppointment kept = new ScheduleAppointment(day.AddHours(9), day.AddHours(10), "Kept");
+                schedule.Appointments.Add(kept);
+                schedule.Appointments.Add(new ScheduleAppointment(day.AddHours(11), day.AddHours(12), "Other"));
+                int asked = 0;
+                schedule.RemovingAppointment += (s, e) => { if (e.Appointment == kept && asked++ == 0) e.Cancel = true; };
+                schedule.Appointments.Clear();
+                Assert.Same(kept, schedule.Appointments.Cast<ScheduleAppointment>().Single());
+                Assert.Same(kept, schedule.GetAppointmentsFromRange(new DateRange(day, day.AddDays(1))).Single());
+            }
+        }
+
+        [Fact]
         public void DateLookupGoesOnPastALongerAppointment()
         {
             // The lookup the Calendar bolds its days from: an appointment that starts first and ends
