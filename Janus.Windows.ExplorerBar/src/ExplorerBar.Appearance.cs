@@ -74,7 +74,7 @@ namespace Janus.Windows.ExplorerBar
 			this.BackColor = (Color)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓊᓌᓔᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
 			this.blendColor = (Color)JanusLayoutReader.GetPropertyValue(reader, StringDecoder.Decode("ᒫᓕᓎᓗᓍᒬᓘᓕᓘᓛ"), typeof(Color), SystemColors.Window);
 			this.Deserialize(reader, StringDecoder.Decode("ᒰᓛᓘᓞᓙᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.GroupsFormatStyle);
-			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
+			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverGroupFormatStyle);
 			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒲᓝᓎᓖᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverItemFormatStyle);
 			this.Deserialize(reader, StringDecoder.Decode("ᒱᓘᓟᓎᓛᒼᓙᓎᓌᓒᓊᓕᒰᓛᓘᓞᓙᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.HoverSpecialGroupFormatStyle);
 			this.Deserialize(reader, StringDecoder.Decode("ᒲᓝᓎᓖᓜᒯᓘᓛᓖᓊᓝᒼᓝᓢᓕᓎ"), this.ItemsFormatStyle);

@@ -153,6 +153,22 @@ namespace Janus.Windows.ExplorerBar.Tests
         }
 
         [Fact]
+        public void ASavedLayoutLoadsTheHoverGroupStyleApartFromTheHoverItemStyle()
+        {
+            bar.HoverGroupFormatStyle.FontName = "Serif";
+            bar.HoverItemFormatStyle.FontName = "Sans";
+            MemoryStream stream = new MemoryStream();
+            bar.SaveLayoutFile(stream);
+
+            ExplorerBar other = new ExplorerBar();
+            stream.Position = 0;
+            other.LoadLayoutFile(stream);
+
+            Assert.Equal("Serif", other.HoverGroupFormatStyle.FontName);
+            Assert.Equal("Sans", other.HoverItemFormatStyle.FontName);
+        }
+
+        [Fact]
         public void AResetStyleKeepsTheColoursOfTheBarsVisualStyle()
         {
             bar.VisualStyle = VisualStyle.Office2003;
