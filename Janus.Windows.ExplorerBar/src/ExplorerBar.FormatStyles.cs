@@ -1136,7 +1136,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     Control back = GetActiveControl(Form.ActiveControl);
                     if (activeItem.ContainerControl.SelectNextControl(back, false, true, true, false))
-                        return false;
+                        return true;
                 }
                 groupindex = activeItem.Group;
                 // When a header is focused, itemindex stays -1. No items of that group are tried,
@@ -1151,7 +1151,7 @@ namespace Janus.Windows.ExplorerBar
                 {
                     Control old = GetActiveControl(Form.ActiveControl);
                     if(activeGroup.ContainerControl.SelectNextControl( old,false, true, true, false))
-                        return false;
+                        return true;
                 }
             }
             else

@@ -17,6 +17,11 @@ namespace Janus.Windows.ExplorerBar.Tests
                 OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0));
                 OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0));
             }
+
+            public bool Key(Keys key)
+            {
+                return ProcessDialogKey(key);
+            }
         }
 
         readonly Form form = new Form();
@@ -187,6 +192,24 @@ namespace Janus.Windows.ExplorerBar.Tests
             Assert.False(layout.IsDirty());
             bar.Columns = 2;
             Assert.True(layout.IsDirty());
+        }
+
+        [Fact]
+        public void ShiftTabOntoAnItemsContainerFocusesItsLastControlOnce()
+        {
+            // Left unpainted: the bar gives its containers no format style to paint with.
+            ExplorerBarItem notes = new ExplorerBarItem("Notes");
+            tasks.Items.Add(notes);
+            notes.Container = true;
+            TextBox first = new TextBox(), last = new TextBox();
+            notes.ContainerControl.Controls.Add(first);
+            notes.ContainerControl.Controls.Add(last);
+            // From Deals, Shift+Tab goes to the Places header, then to Notes, then into Notes.
+            bar.Click(Center(places.Items[0].Bounds));
+            Assert.True(bar.Key(Keys.Tab | Keys.Shift));
+            Assert.True(bar.Key(Keys.Tab | Keys.Shift));
+            Assert.True(bar.Key(Keys.Tab | Keys.Shift));
+            Assert.True(last.Focused);
         }
     }
 }
