@@ -760,7 +760,7 @@ namespace Janus.Windows.ButtonBar
 				return;
 
 			ButtonBarFormatStyle f1 = backStyle.Merge(itemsFormatStyle);
-			ButtonBarFormatStyle f2 = f1.Merge(group.FormatStyle);
+			ButtonBarFormatStyle f2 = f1.Merge(group.ItemsFormatStyle);
 			ButtonBarFormatStyle f3, f4;
 			if( group.Items.Count > 0 && group.Visible )
 			{

@@ -136,5 +136,19 @@ namespace Janus.Windows.ButtonBar.Tests
             Assert.True(System.ComponentModel.TypeDescriptor.GetConverter(typeof(ButtonBarItem)).CanConvertTo(typeof(string)));
             Assert.False(System.ComponentModel.TypeDescriptor.GetProperties(bar)["ThemedAreas"].Converter.CanConvertTo(typeof(int)));
         }
+
+        [Fact]
+        public void ItemsAreMeasuredWithTheGroupsItemsStyleNotItsHeaderStyle()
+        {
+            bar.SelectionArea = SelectionArea.Image;
+            Paint();
+            int height = contacts.Items[0].Bounds.Height;
+            contacts.FormatStyle.FontSize = 30;
+            Paint();
+            Assert.Equal(height, contacts.Items[0].Bounds.Height);
+            contacts.ItemsFormatStyle.FontSize = 30;
+            Paint();
+            Assert.True(contacts.Items[0].Bounds.Height > height);
+        }
     }
 }
