@@ -723,7 +723,7 @@ namespace Janus.Windows.ButtonBar
 					if (grp.View == ButtonBarView.SmallIcons) {
 						DrawItem(g, itm, itm.Boundaries, fmtStyleItem, false);
 					} else {
-						DrawItem(g, itm, itm.Boundaries, fmtStyleItem, false);
+						PaintItem(g, itm, fmtStyleItem, false);
 					}
 
 					fmtStyleItem.DisposeResources();

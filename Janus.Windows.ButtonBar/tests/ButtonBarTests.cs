@@ -150,5 +150,34 @@ namespace Janus.Windows.ButtonBar.Tests
             Paint();
             Assert.True(contacts.Items[0].Bounds.Height > height);
         }
+
+        // The box of the red pixels in a bitmap.
+        static Rectangle RedBox(Bitmap b)
+        {
+            Rectangle box = Rectangle.Empty;
+            for (int x = 0; x < b.Width; x++)
+                for (int y = 0; y < b.Height; y++)
+                    if (b.GetPixel(x, y).ToArgb() == Color.Red.ToArgb())
+                        box = box.IsEmpty ? new Rectangle(x, y, 1, 1) : Rectangle.Union(box, new Rectangle(x, y, 1, 1));
+            return box;
+        }
+
+        [Fact]
+        public void AnItemsAreaIsRedrawnWithTheLayoutOfItsGroupsView()
+        {
+            Bitmap red = new Bitmap(32, 32);
+            using (Graphics g = Graphics.FromImage(red))
+                g.Clear(Color.Red);
+            bar.SelectionArea = SelectionArea.Image;
+            contacts.Items[0].Image = red;
+            Paint();
+            Bitmap painted = new Bitmap(bar.Width, bar.Height), redrawn = new Bitmap(bar.Width, bar.Height);
+            bar.DrawToBitmap(painted, new Rectangle(Point.Empty, bar.Size));
+            using (Graphics g = Graphics.FromImage(redrawn))
+                typeof(ButtonBar).GetMethod("DrawAreaBackground", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                    .Invoke(bar, new object[] { g, ButtonBarArea.Item, contacts.Items[0] });
+            Assert.False(RedBox(painted).IsEmpty);
+            Assert.Equal(RedBox(painted), RedBox(redrawn));
+        }
     }
 }
