@@ -323,8 +323,8 @@ namespace Janus.Windows.ButtonBar
 
         /// <summary>
         /// Runs only after BeginInit. currentLayout is assigned directly rather than through
-        /// CurrentLayout, so no Changing or Changed event fires and the ownership checks are
-        /// skipped.
+        /// CurrentLayout, so no Changing event fires and the ownership checks are skipped; a
+        /// current layout is then applied as the setter applies one, which raises Changed.
         /// </summary>
         void ISupportInitialize.EndInit()
         {
@@ -334,6 +334,7 @@ namespace Janus.Windows.ButtonBar
                 if (this.currentLayout != null)
                 {
                     this.currentLayout.BindTo(this);
+                    this.ApplyCurrentLayout();
                 }
                 // initializing is cleared only after LayoutLoad, so handlers still see
                 // IsInitializing as true.
@@ -676,8 +677,8 @@ namespace Janus.Windows.ButtonBar
                         {
                             this.currentLayout.BindTo(this);
                         }
-                        // While initializing, the layout is only recorded and attached. EndInit
-                        // does not call ApplyCurrentLayout, so nothing here applies it.
+                        // While initializing, the layout is only recorded and attached; EndInit
+                        // applies it.
                         if (!this.initializing)
                         {
                             this.ApplyCurrentLayout();

@@ -179,5 +179,20 @@ namespace Janus.Windows.ButtonBar.Tests
             Assert.False(RedBox(painted).IsEmpty);
             Assert.Equal(RedBox(painted), RedBox(redrawn));
         }
+
+        [Fact]
+        public void ALayoutMadeCurrentWhileInitializingIsAppliedAtEndInit()
+        {
+            bar.BorderStyle = Janus.Windows.ButtonBar.BorderStyle.Flat;
+            ButtonBarLayout layout = bar.GetLayout();
+            layout.IsCurrentLayout = true;
+            ButtonBar other = new ButtonBar();
+            System.ComponentModel.ISupportInitialize init = other;
+            init.BeginInit();
+            other.Layouts.Add(layout);
+            init.EndInit();
+            Assert.Same(layout, other.CurrentLayout);
+            Assert.Equal(Janus.Windows.ButtonBar.BorderStyle.Flat, other.BorderStyle);
+        }
     }
 }
