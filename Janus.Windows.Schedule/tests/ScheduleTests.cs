@@ -485,6 +485,7 @@ namespace Janus.Windows.Schedule.Tests
             Assert.Equal(60000, timer.Interval);
         }
     }
+
     // Visible dates after other views, the in-place editor and the day-view slot layout.
     public class ScheduleDatesAndEditingTests : IDisposable
     {
@@ -557,10 +558,7 @@ namespace Janus.Windows.Schedule.Tests
             Assert.True((bool)typeof(Schedule).GetMethod("CanOccupie", Private).Invoke(schedule, new object[] { early, a, Day(4) }));
         }
     }
-}
 
-namespace Janus.Windows.Schedule.Tests
-{
     // Day ranges, field binding and stored filters of the Schedule.
     public class ScheduleRangeAndFilterTests
     {
