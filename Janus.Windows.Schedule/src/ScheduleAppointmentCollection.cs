@@ -900,7 +900,7 @@ namespace Janus.Windows.Schedule
 			{
 				ScheduleAppointment scheduleappointment = (ScheduleAppointment)items[i];
 				this.Remove(scheduleappointment);
-				if (items.Contains(scheduleappointment))
+				if (i < items.Count && items[i] == scheduleappointment)
 					i++;
 			}
 			this.isClearing = false;
