@@ -240,6 +240,8 @@ Public Class TalneVioApp
 #End Region
 
     Private Shared SRcmdArgs(5) As String
+    ' The environment variable a restart hands the password on in, so no command line shows it.
+    Friend Const RestartPasswordVariable As String = "TALNEVIO_PASSWORD"
 
     Public Shared MessageCaption As String = "TalneVio"
 
@@ -457,7 +459,7 @@ Public Class TalneVioApp
                 ' The password goes to the new instance in its environment, not on its command line.
                 Dim restart As New System.Diagnostics.ProcessStartInfo(FenriLio.Functions.App.GetAppPath & "TalneVio.exe", IIf(SRcmdArgs(0) <> "", SRcmdArgs(0), "0") & " " & CurrentUserID & " """" 0 " & IIf(SRcmdArgs(4) <> "", SRcmdArgs(4), "0") & " " & NumberRestarts)
                 restart.UseShellExecute = False
-                restart.EnvironmentVariables("TALNEVIO_PASSWORD") = pwd2
+                restart.EnvironmentVariables(RestartPasswordVariable) = pwd2
                 System.Diagnostics.Process.Start(restart)
                 ab.EndApplication()
 
@@ -824,9 +826,9 @@ Public Class TalneVioApp
                 For b As Integer = LBound(CmdArgs) To Math.Min(UBound(CmdArgs), UBound(TalneVioApp.SRcmdArgs)) Step 1
                     TalneVioApp.SRcmdArgs(b) = CmdArgs(b)
                 Next
-                ' A restart hands the password on in the environment (TALNEVIO_PASSWORD).
-                If TalneVioApp.SRcmdArgs(2) = "" Then TalneVioApp.SRcmdArgs(2) = Environment.GetEnvironmentVariable("TALNEVIO_PASSWORD")
-                Environment.SetEnvironmentVariable("TALNEVIO_PASSWORD", Nothing)
+                ' A restart hands the password on in the environment.
+                If TalneVioApp.SRcmdArgs(2) = "" Then TalneVioApp.SRcmdArgs(2) = Environment.GetEnvironmentVariable(TalneVioApp.RestartPasswordVariable)
+                Environment.SetEnvironmentVariable(TalneVioApp.RestartPasswordVariable, Nothing)
 
                 Dim cmdstring As String
                 cmdstring = TalneVioApp.SRcmdArgs(0)    'grabs the first parm, not the application name in VB

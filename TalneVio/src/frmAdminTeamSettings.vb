@@ -181,7 +181,7 @@ Public Class frmAdminTeamSettings
         ' The new instance gets the user ID, and the decrypted password in its environment, so it starts as the same user.
         Dim restart As New ProcessStartInfo(str, "0 " & FenriLio.PublicVariables.CurrentUserID & " """" 0")
         restart.UseShellExecute = False
-        restart.EnvironmentVariables("TALNEVIO_PASSWORD") = strPass
+        restart.EnvironmentVariables(TalneVioApp.RestartPasswordVariable) = strPass
         Process.Start(restart)
         TalneVioApp.MainForm.Close()
 
