@@ -177,10 +177,11 @@ Public Class StartTests
                 Threading.Thread.Sleep(500)
                 names.Clear()
                 WindowNames(display, XDefaultRootWindow(display), names)
-                If names.Any(Function(n) n.StartsWith("TalneVio - ")) AndAlso CommandLines(login).Values.Any(Function(c) c.EndsWith(ChrW(0) & "2" & ChrW(0))) Then Exit For
+                ' the restart, the second start
+                restarts = CommandLines(login).Values.Where(Function(c) c.EndsWith(ChrW(0) & "2" & ChrW(0))).ToList()
+                If names.Any(Function(n) n.StartsWith("TalneVio - ")) AndAlso restarts.Count > 0 Then Exit For
             Next
             XCloseDisplay(display)
-            restarts.AddRange(CommandLines(login).Values.Where(Function(c) c.EndsWith(ChrW(0) & "2" & ChrW(0))))
         Finally
             If before IsNot Nothing Then
                 reg.RegistryWriteKey("Database", "NetworkServer", CStr(before), False)
