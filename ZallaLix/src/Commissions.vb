@@ -183,6 +183,7 @@ Public Class SYSATRACommissions
         AddParameter("@TableUC_FK", SqlDbType.Int, 4, TableUC_FK)
         AddParameter("@RecordUC_FK", SqlDbType.Int, 4, RecordUC_FK)
         FillDataSet(ds, "usp_IsUserSplitOnCommission")
+        Return ds.Tables("usp_IsUserSplitOnCommission").Rows.Count > 0
     End Function
 
     ''' <summary>

@@ -298,6 +298,8 @@ Public Class DealProceduresTests
         Assert.Equal(3, back.CommissionDetailsCollection.Count)
         Assert.True(comm.CanUserViewThisCommission(0, CStr(broker), 11, 987654))
         Assert.False(comm.CanUserViewThisCommission(0, CStr(broker + 1000), 11, 987654))
+        Assert.True(comm.IsUserSplitOnCommission(CInt(broker), 11, 987654))
+        Assert.False(comm.IsUserSplitOnCommission(CInt(broker) + 1000, 11, 987654))
 
         back.CommissionFeeDollar = "7000"
         back.CommissionDetailsCollection.RemoveAt(2)
