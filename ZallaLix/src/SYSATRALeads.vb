@@ -138,5 +138,6 @@ Public Class SYSATRALeads
         AddParameter("@LeadAssignmentStatusUC_FK", SqlDbType.Int, 4, myLead.LeadAssignmentStatusUC)
         AddParameter("@LeadResponseStatusUC_FK", SqlDbType.Int, 4, myLead.LeadResponseStatusUC_FK)
         ExecuteStoredProcedure()
+        Return True
     End Function
 End Class

@@ -271,7 +271,7 @@ Public Class ContactProceduresTests
         lead.LeadResponseStatusUC_FK = 0
         da.SaveLead(lead)
         lead.LeadUserID_FK = "agent7"
-        da.AssignLeads(lead)
+        Assert.True(da.AssignLeads(lead))
         Dim log As New clsLeadAssignmentLog
         log.LeadUC_FK = uc
         log.AssignmentDescriptionUC_FK = 1
