@@ -37,12 +37,12 @@ Public Class frmChangeDBProperties
             x.pnDatabaseConnectionInfo.Hide()
         End If
 
-        ' Only the ShowDialog branch assigns the function result. With a main form present, the
-        ' dialog is shown through DisplayDialogForm instead.
+        ' With a main form present, the dialog is shown through DisplayDialogForm, which returns
+        ' the same result.
         If TalneVioApp.MainForm Is Nothing Then
             OpenForm = x.ShowDialog()
         Else
-            TalneVioApp.MainForm.DisplayDialogForm(x)
+            OpenForm = TalneVioApp.MainForm.DisplayDialogForm(x)
         End If
 
     End Function

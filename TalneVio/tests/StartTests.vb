@@ -200,6 +200,32 @@ Public Class StartTests
         Assert.DoesNotContain("secret", Assert.Single(restarts))
     End Sub
 
+    ' The config file not found, the start asks for it over the main window; Test Again finds it now, and the
+    ' dialog answers OK, so the start goes on.
+    <Fact>
+    Public Sub TheConfigDialogOverTheMainWindowAnswersOKOnceTheFileIsFound()
+        WindowsOpenTests.LogIn()
+        WindowsOpenTests.WithMainWindow()
+        Dim server As String = ZallaLix.clsSYSATRAGlobal.NetworkServer
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "TalneVioTests" & Guid.NewGuid.ToString("N"), "bin") & "/"
+        Directory.CreateDirectory(folder)
+        TalneVio.Global.Functions.Config.writeXMLFile(folder & "SRConfig.xml", ZallaLix.clsSYSATRAGlobal.DBDatabase, "sa", "sa", ZallaLix.clsSYSATRAGlobal.DBServer)
+        ZallaLix.clsSYSATRAGlobal.NetworkServer = folder
+        Dim again As New Timer With {.Interval = 200}
+        AddHandler again.Tick, Sub()
+                                   For Each f As frmChangeDBProperties In Application.OpenForms.OfType(Of frmChangeDBProperties)().ToList()
+                                       EventHandlerTests.Click(f, "cmdTestForConfigAgain")
+                                   Next
+                               End Sub
+        again.Start()
+        Try
+            Assert.Equal(DialogResult.OK, frmChangeDBProperties.OpenForm(frmChangeDBProperties.Mode1.eTechSupport, "not found"))
+        Finally
+            again.Dispose()
+            ZallaLix.clsSYSATRAGlobal.NetworkServer = server
+        End Try
+    End Sub
+
     ' The command lines (arguments NUL-separated) of the processes started with the login, by process ID.
     Private Shared Function CommandLines(ByVal login As String) As Dictionary(Of Integer, String)
         Dim found As New Dictionary(Of Integer, String)
