@@ -332,12 +332,14 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void Clear()
 		{
-			// The loop index never advances: i-- and i++ cancel, so it always takes item 0. The
-			// loop relies on each Remove shrinking the list and stops once the list is empty.
+			// i-- and i++ cancel, so the loop takes the item at i again after each Remove shrinks
+			// the list; an item the control keeps is stepped over, so the loop still ends.
 			for (int i = 0; i < this.List.Count; i--, i++)
 			{
 				Janus.Windows.TimeLine.TimeLineItem item = (Janus.Windows.TimeLine.TimeLineItem)this.List[i];
 				this.Remove(item);
+				if (this.List.Contains(item))
+					i++;
 			}
 			// One Clear notification is sent after the per-item Remove notifications.
 			DoSetDirty(null, EditType.Clear);

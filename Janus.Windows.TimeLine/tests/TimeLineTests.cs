@@ -383,4 +383,21 @@ public class TimeLineTests : IDisposable
         timeLine.GroupIndent = 35;
         Assert.True(layout.IsDirty());
     }
+
+    // Clear removes every item but the ones a RemovingItem handler keeps; the count stops a Clear
+    // that would ask about the kept item for ever.
+    [Fact]
+    public void ClearRemovesAllButTheItemsTheRemovingHandlerKeeps()
+    {
+        TimeLineItem sketch = Item("Sketch");
+        int asked = 0;
+        timeLine.RemovingItem += (sender, e) =>
+        {
+            Assert.True(++asked < 100);
+            e.Cancel = e.Item == sketch;
+        };
+        timeLine.Items.Clear();
+        Assert.Equal(1, timeLine.Items.Count);
+        Assert.True(timeLine.Items.Contains(sketch));
+    }
 }
