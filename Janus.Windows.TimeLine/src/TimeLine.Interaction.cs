@@ -726,7 +726,7 @@ namespace Janus.Windows.TimeLine
 				Point pt = this.PointToClient(Cursor.Position);
 				OverScroll(pt);
 				DateTime dateTime = GetDateTimeAt(pt);
-				if (this.snapToGridLines)
+				if (this.snapToGridLines && dateTime != DateTime.MinValue)
 					dateTime = Floor(dateTime, this.BottomTier.Interval, this.BottomTier.Count);
 				// GetDateTimeAt returns MinValue when the pointer is outside the time grid. The
 				// clones then snap back to their original values.

@@ -400,4 +400,24 @@ public class TimeLineTests : IDisposable
         Assert.Equal(1, timeLine.Items.Count);
         Assert.True(timeLine.Items.Contains(sketch));
     }
+
+    // A drag with snap to grid lines goes on when the pointer leaves the time grid, also on a
+    // scale of two-month steps; the drag state, which no public member sets, is set by reflection.
+    [Fact]
+    public void ADragSnappingToTwoMonthStepsGoesOnOutsideTheGrid()
+    {
+        timeLine.SuspendTimescaleValidation();
+        timeLine.BottomTier.Interval = TimeLineInterval.Month;
+        timeLine.BottomTier.Count = 2;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
+        timeLine.ResumeTimescaleValidation();
+        Redraw();
+        BindingFlags hidden = BindingFlags.NonPublic | BindingFlags.Instance;
+        typeof(TimeLine).GetField("snapToGridLines", hidden).SetValue(timeLine, true);
+        typeof(TimeLine).GetField("draggedItems", hidden).SetValue(timeLine, new System.Collections.ArrayList { Item("Plan").Clone() });
+        Cursor.Position = timeLine.PointToScreen(new Point(10, timeLine.Height + 50));
+        Assert.Equal(DateTime.MinValue, timeLine.GetDateTimeAt());
+        typeof(TimeLine).GetMethod("OnQueryContinueDrag", hidden)
+            .Invoke(timeLine, new object[] { new QueryContinueDragEventArgs(1, false, DragAction.Continue) });
+    }
 }
