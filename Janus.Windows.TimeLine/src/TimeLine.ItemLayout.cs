@@ -872,7 +872,6 @@ namespace Janus.Windows.TimeLine
 					leftCoordinate += (double)daysDiff2 / (double)daysInCurrentMonth / bottomTier.Count;
 					break;
 				case TimeLineInterval.Week:
-					startDateTime = startDateTime.Date;
 					TimeSpan diffs = endDateTime.Date.Subtract(startDateTime.Date);
 					// secondsPerInterval is seconds per bottom interval times Count, so 86400/(secondsPerInterval/7) is 1/Count.
 					// 14 days with Count 1 gives 14/7 = 2 intervals.

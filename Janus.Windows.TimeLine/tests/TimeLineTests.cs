@@ -420,4 +420,33 @@ public class TimeLineTests : IDisposable
         typeof(TimeLine).GetMethod("OnQueryContinueDrag", hidden)
             .Invoke(timeLine, new object[] { new QueryContinueDragEventArgs(1, false, DragAction.Continue) });
     }
+
+    // On a week scale an item from noon to noon a week later starts at noon and is one week wide.
+    [Fact]
+    public void OnAWeekScaleAnItemFromNoonToNoonIsOneWeekWide()
+    {
+        DataTable tasks = (DataTable)timeLine.DataSource;
+        tasks.Rows[0]["Start"] = day.AddHours(12);
+        tasks.Rows[0]["End"] = day.AddDays(7).AddHours(12);
+        timeLine.ItemSizeMode = ItemSizeMode.DurationBased;
+        timeLine.SuspendTimescaleValidation();
+        timeLine.BottomTier.Interval = TimeLineInterval.Week;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Month;
+        timeLine.ResumeTimescaleValidation();
+        timeLine.Refetch();
+        Redraw();
+        int y = RowOf("Plan", timeLine.IntervalWidth), first = -1, last = -1;
+        for (int x = 0; x < timeLine.Width; x++)
+        {
+            TimeLineItem item = timeLine.GetItemAt(x, y);
+            if (item != null && item.Text == "Plan")
+            {
+                if (first < 0)
+                    first = x;
+                last = x;
+            }
+        }
+        Assert.Equal(day.AddHours(12), timeLine.GetDateTimeAt(first, y));
+        Assert.Equal(timeLine.IntervalWidth, last - first + 1);
+    }
 }
