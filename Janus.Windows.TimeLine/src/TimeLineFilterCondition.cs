@@ -164,7 +164,7 @@ namespace Janus.Windows.TimeLine
                 }
                 if (this.field != value)
                 {
-                    field = value;
+                    this.field = value;
                 }
             }
         }
@@ -384,7 +384,7 @@ namespace Janus.Windows.TimeLine
                         return tg;
                     }
 
-                    if (field != null) {
+                    if (this.field != null) {
                         return this.field.TimeLine;
                     }
 

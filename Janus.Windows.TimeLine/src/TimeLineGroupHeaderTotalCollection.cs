@@ -104,10 +104,10 @@ namespace Janus.Windows.TimeLine
 		[TypeConverter(typeof(Janus.Windows.TimeLine.Design.FieldConverter))]
 		public TimeLineField Field
 		{
-			get { return field; }
+			get { return this.field; }
 			set
 			{
-				field = value;
+				this.field = value;
 				NotifyChanged();
 			}
 		}
@@ -296,7 +296,7 @@ namespace Janus.Windows.TimeLine
 
 		Janus.Windows.Common.IJanusField IJanusGroupHeaderTotal.Field
 		{
-			get { return field; }
+			get { return this.field; }
 			set
 			{
 				// The shared interface accepts any IJanusField, so fields from other controls are

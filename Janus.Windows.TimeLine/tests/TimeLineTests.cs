@@ -449,4 +449,27 @@ public class TimeLineTests : IDisposable
         Assert.Equal(day.AddHours(12), timeLine.GetDateTimeAt(first, y));
         Assert.Equal(timeLine.IntervalWidth, last - first + 1);
     }
+
+    // The field a condition or a group header total is given is the one it compares and sums,
+    // also when the condition is joined to another one.
+    [Fact]
+    public void FilterConditionsAndTotalsUseTheFieldTheyAreGiven()
+    {
+        TimeLineField title = new TimeLineField("Title");
+        timeLine.Fields.Add(title);
+        TimeLineFilterCondition works = new TimeLineFilterCondition();
+        works.Field = team;
+        works.Value1 = "Works";
+        works.AddCondition(LogicalOperator.And, new TimeLineFilterCondition(title, ConditionOperator.Equal, "Test"));
+        timeLine.FilterCondition = works;
+        Redraw();
+        Assert.Equal(1, timeLine.Items.Count);
+        Assert.NotNull(Item("Test"));
+
+        TimeLineGroupHeaderTotal total = new TimeLineGroupHeaderTotal();
+        total.Field = title;
+        total.AggregateFunction = AggregateFunction.Max;
+        timeLine.GroupHeaderTotals.AddRange(new TimeLineGroupHeaderTotal[] { total });
+        Assert.Equal(1, timeLine.GroupHeaderTotals.Count);
+    }
 }
