@@ -44,9 +44,9 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public void Clear()
 		{
-            // Clearing does nothing when the collection has an owner; ClearOrKeep removes the
-            // items regardless.
-            if (owner == null)
+            // Clearing does nothing while the owning condition is in use (has an owner itself);
+            // ClearOrKeep removes the items regardless.
+            if (owner == null || owner.owner == null)
             {
 			    while(filterConditionArrayList.Count != 0) 
 			    {

@@ -472,4 +472,20 @@ public class TimeLineTests : IDisposable
         timeLine.GroupHeaderTotals.AddRange(new TimeLineGroupHeaderTotal[] { total });
         Assert.Equal(1, timeLine.GroupHeaderTotals.Count);
     }
+
+    // A copy of a filter is free to change: cleared, it keeps none of the copied conditions.
+    [Fact]
+    public void AClearedCopyOfAFilterFiltersByItsNewConditionAlone()
+    {
+        TimeLineFilterCondition either = new TimeLineFilterCondition(team, ConditionOperator.Equal, "Works");
+        either.AddCondition(LogicalOperator.Or, new TimeLineFilterCondition(team, ConditionOperator.Equal, "Design"));
+        TimeLineFilterCondition copy = (TimeLineFilterCondition)either.Clone();
+        copy.Clear();
+        copy.Field = team;
+        copy.Value1 = "Works";
+        timeLine.FilterCondition = copy;
+        Redraw();
+        Assert.Equal(2, timeLine.Items.Count);
+        Assert.Null(Item("Plan"));
+    }
 }
