@@ -493,7 +493,7 @@ namespace Janus.Windows.TimeLine
 									PaintRowHeader(g, rowTop, startingY, currentRow, 
 										currentRow.GroupRow, previousRow, 
 										stringFormat, rowHeaderIsThemed, visualStyleRowHeader,
-										defaultGroupRowStyle, viewRectangle);
+										defaultRowHeaderStyle, viewRectangle);
 								}
 							}
 							rowTop += (topRow.NodeIndex - currentRow.NodeIndex) * (RowHeight - 1);

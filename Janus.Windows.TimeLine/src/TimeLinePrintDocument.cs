@@ -1642,7 +1642,7 @@ namespace Janus.Windows.TimeLine
                                 top -= (currentRow - index) * (rowHeight - 1);
                                 if (row.GroupRowHeaderRectangle != System.Drawing.Rectangle.Empty)
                                 {
-                                    PaintRowHeader(g, top, rowsTop, row, row.GroupRow, previousRow, stringFormat, groupStyle, bounds);
+                                    PaintRowHeader(g, top, rowsTop, row, row.GroupRow, previousRow, stringFormat, headerStyle, bounds);
                                 }
                                 top += (currentRow - index) * (rowHeight - 1);
                             }

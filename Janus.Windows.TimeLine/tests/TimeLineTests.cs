@@ -488,4 +488,35 @@ public class TimeLineTests : IDisposable
         Assert.Equal(2, timeLine.Items.Count);
         Assert.Null(Item("Plan"));
     }
+
+    // A row header that starts above the first row in view is drawn in the row header style,
+    // as when it starts in view: its expand box takes the row headers' red, not the group rows' blue.
+    [Fact]
+    public void ARowHeaderReachingIntoTheViewFromAboveKeepsTheRowHeaderStyle()
+    {
+        DataTable tasks = (DataTable)timeLine.DataSource;
+        for (int i = 0; i < 30; i++)
+            tasks.Rows.Add(day, day.AddDays(1), "More " + i, "Design");
+        timeLine.ShowLastGroupAsRowHeader = true;
+        timeLine.RowHeaderGroupMode = GroupMode.Expanded;
+        timeLine.RowHeadersFormatStyle.BackColor = Color.Red;
+        timeLine.GroupRowsFormatStyle.BackColor = Color.Blue;
+        timeLine.Refetch();
+        Redraw();
+        object[] wheel = { Message.Create(timeLine.Handle, 0x20a, (IntPtr)((-120 << 16) | 4), IntPtr.Zero) };
+        typeof(TimeLine).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(timeLine, wheel);
+        Redraw();
+        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
+        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
+        bool red = false, blue = false;
+        for (int y = 0; y < timeLine.Height; y++)
+            for (int x = 0; x < timeLine.GroupIndent; x++)
+            {
+                Color c = bitmap.GetPixel(x, y);
+                red |= c.ToArgb() == Color.Red.ToArgb();
+                blue |= c.ToArgb() == Color.Blue.ToArgb();
+            }
+        Assert.True(red);
+        Assert.False(blue);
+    }
 }
