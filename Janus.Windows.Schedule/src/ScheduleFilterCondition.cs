@@ -267,8 +267,8 @@ namespace Janus.Windows.Schedule
                 else
                     s = owner.Schedule;
 
-                if (s == null && field != null)
-                    return field;
+                if (s == null && this.field != null)
+                    return this.field.Schedule;
                 else
                     return s;
             }
@@ -308,14 +308,14 @@ namespace Janus.Windows.Schedule
         {
             get
             {
-                return field;
+                return this.field;
             }
             set
             {
                 if (owner != null)
                     throw new InvalidOperationException(immutableProperty);
-                if (value != field)
-                    field = value;
+                if (value != this.field)
+                    this.field = value;
             }
         }
 

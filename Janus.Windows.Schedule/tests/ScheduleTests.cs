@@ -413,7 +413,7 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
-        public void NegatedConditionHidesTheAppointmentsItMatches()
+        public void ConditionsShowOnlyTheAppointmentsTheyMatch()
         {
             System.Data.DataTable table = new System.Data.DataTable("tblCalendarItems");
             table.Columns.Add("StartDateTime", typeof(DateTime));
@@ -430,6 +430,13 @@ namespace Janus.Windows.Schedule.Tests
             notToDo.Negation = true;
             schedule.FilterCondition = notToDo;
             Assert.Equal(new[] { Day(4).AddHours(11) }, StartsOn(Day(4)));
+
+            // the calendar's own form: the field set through the property
+            ScheduleFilterCondition toDo = new ScheduleFilterCondition();
+            toDo.Field = field;
+            toDo.Value1 = "ToDo";
+            schedule.FilterCondition = toDo;
+            Assert.Equal(new[] { Day(4).AddHours(9) }, StartsOn(Day(4)));
         }
 
         [Fact]
