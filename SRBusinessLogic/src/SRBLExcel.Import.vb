@@ -469,18 +469,18 @@ skipthis2:
                                                 End If
                                                 collectivecontact(c).DateTimeEntered = Format(Date.Now, "M/d/yyyy h:mm:ss tt")
                                                 collectivecontact(c).ABookImportBatchUC_FK = ib.ImportBatchUC
-                                                ' WhoModified carries the relationship description
+                                                ' PropRole carries the relationship description
                                                 ' from the sheet. It is copied to the link and then
-                                                ' cleared so it is not saved on the contact.
-                                                rc.ContactDescription = collectivecontact(c).WhoModified
-                                                collectivecontact(c).WhoModified = ""
+                                                ' cleared on the contact.
+                                                rc.ContactDescription = collectivecontact(c).PropRole
+                                                collectivecontact(c).PropRole = ""
                                                 collectivecontact(c).IsPrivate = ImportContactPrivate
                                                 collectivecontact(c).OwnerID = contactowner
                                                 abbl.SaveContactInfo(userloginname, collectivecontact(c))
                                                 rc.ContactUniqueCode = collectivecontact(c).UniqueCode
                                             Else
                                                 rc.ContactUniqueCode = basicid
-                                                rc.ContactDescription = collectivecontact(c).WhoModified
+                                                rc.ContactDescription = collectivecontact(c).PropRole
                                             End If
                                             prop.RelatedContactCollection.Add(rc)
                                         End If

@@ -243,7 +243,7 @@ Partial Public Class SRBLImportExportBase
                     Case "url"
                         contact.URL = value
                     Case "role description"
-                        contact.WhoModified = value
+                        contact.PropRole = value
                     Case Else
                         errmsg = srfieldname & "-invalid field name"
                         retval = False

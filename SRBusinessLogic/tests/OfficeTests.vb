@@ -52,3 +52,36 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Assert.Equal("Dear Ada," & vbFormFeed & "Dear Ben,", File.ReadAllText(dir & "\Merged\Merge-BATCH.doc"))
     End Sub
 End Class
+
+''' <summary>
+''' Sheets read through the Excel stand-in and imported into the installed database.
+''' </summary>
+Public Class SRBLExcelImportTests
+    Private Shared Function Import(ByVal t As FenriLio.Enums.eTables, ByVal ParamArray rows() As String) As Boolean
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(dir & "\sheet.xls", String.Join(vbCrLf, rows))
+        Dim map As New DataTable
+        map.Columns.Add("TalneVio Field")
+        For Each field As String In rows(0).Split(","c)
+            map.Rows.Add(field)
+        Next
+        Return (New SRBLExcel).ImportFromExcel(t, SRBLExcel.eDuplicateSetting.eImportAsNew, SRBLExcel.eQuickAddSetting.eImportWithQuickAdd,
+            SRBLExcel.eUnmappedFieldsSetting.eDoNotImport, True, "Roles", "agent", dir & "\sheet.xls", map, dir, dir)
+    End Function
+
+    ' A sheet's Role Description is the contact's role, not who last changed it: a contact comes in with no
+    ' modifier, and a property's related contact comes in with its role on the link to the property.
+    <Fact>
+    Public Sub RoleDescriptionIsNotStoredAsTheContactsModifier()
+        SRBLCommissionsTests.UseStandIn()
+        Dim mark As String = "Role" & New Random().Next(100000, 999999)
+        Assert.True(Import(FenriLio.Enums.eTables.eContactTable, "First Name,Last Name,Role Description", "Rita," & mark & ",Buyer"))
+        Assert.Equal("", SRBusinessLogic.Global.Functions.Misc.GetDataTable("SELECT ABookWhoEdit FROM tblAddressBook WHERE ABookLastName = '" & mark & "'").Rows(0)(0) & "")
+
+        Assert.True(Import(FenriLio.Enums.eTables.ePropertyTable, "File As Name,Contact 1 - Last Name,Contact 1 - Role Description", "Tower " & mark & "," & mark & "S,Seller"))
+        Dim link As DataTable = SRBusinessLogic.Global.Functions.Misc.GetDataTable("SELECT PRC.Description, AB.ABookWhoEdit FROM tblPropertyRelatedContacts PRC INNER JOIN tblAddressBook AB ON AB.ABookUniqueCode = PRC.ABookUC_FK WHERE AB.ABookLastName = '" & mark & "S'")
+        Assert.Equal("Seller", link.Rows(0)("Description"))
+        Assert.Equal("", link.Rows(0)("ABookWhoEdit") & "")
+    End Sub
+End Class
