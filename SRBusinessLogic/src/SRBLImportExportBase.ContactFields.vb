@@ -141,7 +141,7 @@ Partial Public Class SRBLImportExportBase
             Case Is = "url"
                 Return contact.URL
             Case Is = "role description"
-                Return contact.WhoModified
+                Return contact.PropRole
             Case Is = "salutation first last"
                 If Not indcontact Is Nothing Then
                     tempstring = indcontact.Salutation

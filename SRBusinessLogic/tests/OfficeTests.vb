@@ -30,6 +30,28 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Assert.Equal(1L, creation.NumCopiesOfCreatedTemplateOnRecord(CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable, contactUC))
     End Sub
 
+    ' The contact's role description is not the user who last changed the contact: a contact changed by another
+    ' user and holding no role gives an empty role.
+    <Fact>
+    Public Sub RoleDescriptionIsNotTheUserWhoLastChangedTheContact()
+        SRBLCommissionsTests.UseStandIn()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(dir & "\Role.dot", "Role: <</Role Description/>>.")
+        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Rhea", .LastName = "Role", .FileAs = "Role, Rhea"}
+        Dim contactUC As Integer = (New SRBLAddressBook).SaveContactInfo("", contact)
+        Assert.True((New SRBLAddressBook).UpdateContactInfo("editor", contact))
+        Dim template As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplatePath = "Role.dot", .DocTemplateDescription = "Role",
+            .DocTemplateTableUC_FK = CStr(FenriLio.Enums.eTables.eContactTable), .DocTemplateIsCreatable = "True", .DocTemplateCreateUseCodes = "True",
+            .DocTemplateCreateDirectory = "Roles", .DocTemplateCreateFileName = "Role.doc", .DocTemplateCreateDescription = "Role",
+            .DocTemplateCreateAllowMoreThanOneCopy = "True", .DocTemplateCreateMergedLabelDocument = "False"}
+        Assert.True((New SRBLDocTemplate).SaveDocTemplate(template))
+
+        Assert.True((New SRBLDocumentFromTemplateCreation).NewDocumentFromTemplate("agent", dir, dir, CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable,
+            CStr(contactUC), "Role", True, False, False))
+        Assert.Equal("Role: .", File.ReadAllText(dir & "\Roles\Role" & contactUC & ".doc"))
+    End Sub
+
     ' One merged document for two contacts: each record's letter follows the last in the one saved file.
     <Fact>
     Public Sub MergedLettersForTwoContactsAreSavedInOneDocument()
