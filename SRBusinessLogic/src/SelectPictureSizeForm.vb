@@ -83,8 +83,9 @@ Public Class SelectPictureSizeForm
         unit = newunit
 
         ' unit is already the new unit here, so the preview resize that this change triggers reads
-        ' the right unit.
+        ' the right unit. With Lock ratio on, the width's change sets the height as well.
         If IsNumeric(txtWidth.Text) = True Then txtWidth.Text = ScaleX(CDbl(txtWidth.Text), oldunit, newunit)
+        If chkLockRatio.Checked = False And IsNumeric(txtHeight.Text) = True Then txtHeight.Text = ScaleY(CDbl(txtHeight.Text), oldunit, newunit)
     End Sub
 
     Private Sub cmbPictureSize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPictureSize.SelectedIndexChanged

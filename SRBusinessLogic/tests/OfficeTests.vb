@@ -73,6 +73,32 @@ Public Class SRBLDocumentFromTemplateCreationTests
             ucs, "Merged letters", True, True, False))
         Assert.Equal("Dear Ada," & vbFormFeed & "Dear Ben,", File.ReadAllText(dir & "\Merged\Merge-BATCH.doc"))
     End Sub
+    ' A picture's size chosen in the size dialog with Lock ratio off, 200 x 100 pixels, then shown in inches, is
+    ' still 200 x 100 pixels: the height is converted as well as the width.
+    <Fact>
+    Public Sub PictureSizeKeepsItsHeightWhenTheUnitChanges()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N") & ".png")
+        Using picture As New System.Drawing.Bitmap(400, 300)
+            picture.Save(file)
+        End Using
+        Dim drive As EventHandler = Nothing
+        drive = Sub(sender, e)
+                    Dim f As Form = Application.OpenForms.OfType(Of SelectPictureSizeForm).FirstOrDefault()
+                    If f Is Nothing Then Return
+                    RemoveHandler Application.Idle, drive
+                    Dim c As Func(Of String, Control) = Function(name) f.Controls.Find(name, True)(0)
+                    CType(c("chkLockRatio"), CheckBox).Checked = False
+                    c("txtWidth").Text = "200"
+                    c("txtHeight").Text = "100"
+                    CType(c("optInches"), RadioButton).Checked = True
+                    CType(c("cmdSelect"), Button).PerformClick()
+                End Sub
+        AddHandler Application.Idle, drive
+        Dim width, height As Double
+        SelectPictureSizeForm.OpenForPath(file, 600, 800, width, height)
+        Assert.InRange(width, 199.0, 201.0)
+        Assert.InRange(height, 99.0, 101.0)
+    End Sub
 End Class
 
 ''' <summary>
