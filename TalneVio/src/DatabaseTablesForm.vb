@@ -471,7 +471,7 @@ Public Class DatabaseTablesForm
             Case eLogicalLookupTables.etblCity
                 check = "SELECT CityUC_FK FROM tblNeighborhood WHERE CityUC_FK=" & entry
             Case eLogicalLookupTables.etblContactInteractionTypes
-                check = "SELECT ActivityTypeUC, ActivityTypeDescription from tblActivityTypes WHERE ActivityTypeUC=" & entry
+                check = "SELECT ABActivityTypeUC_FK FROM tblABookActivity WHERE ABActivityTypeUC_FK=" & entry
             Case eLogicalLookupTables.etblLoanTypes
                 check = "SELECT DealFinancingLoanTypeUC_FK FROM tblDealFinancing WHERE DealFinancingLoanTypeUC_FK=" & entry
             Case eLogicalLookupTables.etblHouseType

@@ -471,6 +471,50 @@ Public Class CommandTests
         Assert.Equal({"Surveyor " & mark & " Surveyor " & mark & " Engineer False", "Z" & mark.Substring(0, 1) & " Zedland " & mark}, seen)
     End Sub
 
+    ' Tools, Admin Options, Customizable Lists, Contact Interaction Types: Delete takes off a type no activity holds and
+    ' refuses one an activity holds (every type was found in use, by its own row).
+    <Fact>
+    Public Sub ToolsAdminListsDeleteOnlyAnInteractionTypeNoActivityHolds()
+        Dim user As String = LogInWithRights(True)
+        Dim types() As String = {"Walk-in " & user, "Open house " & user}
+        For Each type As String In types
+            TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblActivityTypes (ActivityTypeDescription) VALUES ('" & type & "')")
+        Next
+        Dim held As String = TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ActivityTypeUC FROM tblActivityTypes WHERE ActivityTypeDescription = '" & types(1) & "'")
+        Dim book As New SRBusinessLogic.SRBLAddressBook
+        Dim uc As Integer = book.SaveContactInfo(user, New ZallaLix.clsAddressBookIndividual With {.FirstName = "Ivo", .LastName = "I" & user, .FileAs = "I" & user & ", Ivo", .WhoEntered = user})
+        Assert.True(book.SaveActivity(New ZallaLix.clsAddressBookActivity With {.ABActivityABookUC_FK = CStr(uc), .ABActivityTypeUC_FK = held, .ABActivityNotes = "Came by",
+            .ABActivityDateTimeEntered = CStr(Now), .ABActivityWhoEnteredUserLogin_FK = user}))
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmAdmin), Sub(f) EventHandlerTests.Click(f, "btnDataTables")},
+            {GetType(DatabaseTablesForm), Sub(f)
+                                              Dim lists As ComboBox = EventHandlerTests.Member(f, "cmbTables")
+                                              Dim list As Janus.Windows.GridEX.GridEX = EventHandlerTests.Member(f, "gexSelectedTable")
+                                              Try
+                                                  lists.SelectedIndex = lists.FindStringExact("Contact Interaction Types")
+                                                  For Each type As String In types
+                                                      list.Row = list.GetRows().Single(Function(r) r.RowType = Janus.Windows.GridEX.RowType.Record AndAlso r.Cells("Interaction Type").Text = type).Position
+                                                      EventHandlerTests.Click(f, "cmdDelete")
+                                                  Next
+                                              Finally
+                                                  f.Close()
+                                              End Try
+                                          End Sub}}
+        Dim messages As New List(Of String)
+        Dim level As Integer = ZallaLix.clsSYSATRAGlobal.SoftwareLevel
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic
+        Dim failed As List(Of String)
+        Try
+            failed = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+                {"Admin Options", Sub() MenuItem("&Tools", "Admin Options...").PerformClick()}}, drive, messages)
+        Finally
+            ZallaLix.clsSYSATRAGlobal.SoftwareLevel = level
+        End Try
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal({"The item selected is in use and can not be deleted."}, messages)
+        Assert.Equal(held, TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ActivityTypeUC FROM tblActivityTypes WHERE ActivityTypeDescription LIKE '%" & user & "'"))
+    End Sub
+
     ' Tools, Outlook: Export Appointments puts the calendar's appointment into Outlook (the stand-in's folders under a
     ' fresh user folder).
     <Fact>
