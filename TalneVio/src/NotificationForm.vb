@@ -914,7 +914,7 @@ Public Class NotificationForm
 
         'send notifications to the deal-related users.
         Dim reluserarr() As String = Split([Global].Functions.Data.GetCommaSeparatedStringFromDataTable(reldt, "DealRelatedSalespeopleABookUniqueCode_FK", False, "", False, ",", False), ",")
-        For x = 0 To UBound(reluserarr)
+        For x = 0 To reldt.Rows.Count - 1
             CreateNotification(Enums.eNotificationTypes.eYourDealHasBeenApproved, CType(reluserarr(x), Long), dealuc)
         Next
 

@@ -286,4 +286,23 @@ Public Class PropertyDealTests
         Assert.Equal({"Appraisal Date"}, left)
     End Sub
 
+    ' A deal with no salesperson related to it is approved as the notification window's Approve approves it, the
+    ' choice of users to tell cancelled (the empty list of related salespeople gave one empty code, whose conversion
+    ' stopped the approval with an error). The window's list of deals is not read here: the stand-in server refuses
+    ' its nested joins.
+    <Fact>
+    Public Sub ADealWithNoRelatedSalespeopleIsApproved()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim mark As String = "Approve " & userID
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = mark}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Assert.True((New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = mark, .DealType_FK = "2", .DealBrokeragePropertyUC_FK = prop.PropertyUC, .DealBrokerageWhoEnteredUserLogin_FK = userID}))
+        Dim deal As Long = CLng(TalneVio.Global.Functions.Data.GetDataFromSql("SELECT DealUC FROM tblDeal WHERE DealName = '" & mark & "'"))
+        Using f As New NotificationForm
+            GetType(NotificationForm).GetField("emailcanceled", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, True)
+            GetType(NotificationForm).GetMethod("ApproveDeal", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {deal})
+        End Using
+        Assert.Equal("3", TalneVio.Global.Functions.Data.GetDataFromSql("SELECT ApprovalStatus FROM tblDeal WHERE DealUC = " & deal))
+    End Sub
+
 End Class
