@@ -64,16 +64,13 @@ Public Class PropertiesFolder
 
         Dim allowMultiBuildings As Boolean = CBool(ZallaLix.Global.PublicVariables.AdminSettings.PropertySettings.PropertyUnitsVisibleOnMainScreen)
         
-        ' Each load starts from a new dataset. It is only filled at software level R; at other
-        ' levels the grid is bound to an empty set.
+        ' Each load starts from a new dataset, filled at every software level.
         DataProvider = New TalneVioDataSet
 
-        If clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
-            DataProvider.Merge(oDAL.GetPropertyListByClass(CInt(Me.mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
-                ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
-                 False, FenriLio.PublicVariables.IdsForAllContactsLists, _
-                TalneVioApp.CanViewPrivateProperties, canApprove, allowMultiBuildings, 0))
-        End If
+        DataProvider.Merge(oDAL.GetPropertyListByClass(CInt(Me.mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, _
+            ZallaLix.Global.PublicVariables.AdminSettings.TeamSettings, FenriLio.PublicVariables.MyTeams, _
+             False, FenriLio.PublicVariables.IdsForAllContactsLists, _
+            TalneVioApp.CanViewPrivateProperties, canApprove, allowMultiBuildings, 0))
         TalneVioApp.MainForm.UpdateProgressBar(15)
 
         If mContentViewControl Is Nothing Then

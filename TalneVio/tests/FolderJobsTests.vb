@@ -38,6 +38,27 @@ Public Class FolderJobsTests
         CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Save and Close").PerformClick()
     End Sub
 
+    ' Above the Basic level the Properties folder still lists its property once View, Show Unapproved Deals and
+    ' Properties loads it again (the folder filled its list at the Basic level alone, and emptied the grid).
+    <Fact>
+    Public Sub PropertiesStayListedAboveBasicWhenShowUnapprovedLoadsThemAgain()
+        Dim userID As String = WindowsOpenTests.LogIn()
+        Dim main As MainForm = ContactsFolderTests.ContactsFolder()
+        Dim mark As String = "Unapproved " & userID
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(New ZallaLix.clsProperty With {.PropertyFileAsName = mark, .PropertyPrivate = "False"}))
+        Dim listed = Function() ContactsFolderTests.Rows(main).Where(Function(r) r.Cells("PropertyFileAsName").Text = mark).Count()
+        ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro
+        Try
+            main.CurrentFolder = TalneVioApp.RootFolder.PropertiesFolder
+            Assert.Equal(1, listed())
+            CommandTests.MenuItem("&View", "Show Unapproved Deals and Properties").PerformClick()
+            Assert.Equal(1, listed())
+        Finally
+            ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
+            CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
+        End Try
+    End Sub
+
     ' Two to-dos added by New are listed at once; one is opened by Open, its subject edited and saved; it is
     ' deleted by Delete and the other by the Delete key, both off the list and marked Deleted in the database.
     <Fact>
