@@ -75,13 +75,9 @@ Public Class TransactionsSubFolder
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
         DataProvider = New TalneVioDataSet
-        ' List data is merged only at Basic level. At any other level the grid is bound to
-        ' a new, empty TalneVioDataSet.
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
-            ' CInt throws on a non-numeric entry type, so this folder must be given a numeric
-            ' pFolderEntryType.
-            DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
-        End If
+        ' CInt throws on a non-numeric entry type, so this folder must be given a numeric
+        ' pFolderEntryType.
+        DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
 
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
@@ -202,9 +198,7 @@ Public Class TransactionsFolder
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
         DataProvider = New TalneVioDataSet
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
-            DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
-        End If
+        DataProvider.Merge(DealData.GetDealListByType(CInt(mFolderEntryType), FenriLio.PublicVariables.UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, FenriLio.PublicVariables.IdsForAllContactsLists, False, TalneVioApp.CanViewPrivateProperties, canApproveFolder, 0))
 
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
@@ -308,11 +302,8 @@ Public Class ToDoFolder
         Dim todoData As SRBusinessLogic.SRBLToDos = New SRBusinessLogic.SRBLToDos
         DataProvider = New TalneVioDataSet
 
-        If (SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic) Then
-            ' Only the current user's to-dos are requested, and only at Basic level. At
-            ' other levels the list stays empty.
-            DataProvider.Merge(CType(todoData.GetToDoList(FenriLio.PublicVariables.CurrentUserID, False, False, False, False), DataSet))
-        End If
+        ' Only the current user's to-dos are requested.
+        DataProvider.Merge(CType(todoData.GetToDoList(FenriLio.PublicVariables.CurrentUserID, False, False, False, False), DataSet))
 
         TalneVioApp.MainForm.UpdateProgressBar(15)
 
@@ -509,11 +500,9 @@ Public Class PropertiesSubFolder
         TalneVioApp.MainForm.UpdateProgressBar(15)
 
 
-        If SoftwareLevel = FenriLio.Enums.eSoftwareLevel.eBasic Then
-            ' CInt throws on a non-numeric entry type, so the property class passed to the
-            ' constructor must be numeric.
-            DataProvider.Merge(propData.GetPropertyListByClass(CInt(mFolderEntryType), UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, False, FenriLio.PublicVariables.IdsForAllContactsLists, TalneVioApp.CanViewPrivateProperties, canApproveFolder, showUnitsOnMainScreen, 0))
-        End If
+        ' CInt throws on a non-numeric entry type, so the property class passed to the
+        ' constructor must be numeric.
+        DataProvider.Merge(propData.GetPropertyListByClass(CInt(mFolderEntryType), UcsForAllPropsDealsLists, AdminSettings.TeamSettings, MyTeams, False, FenriLio.PublicVariables.IdsForAllContactsLists, TalneVioApp.CanViewPrivateProperties, canApproveFolder, showUnitsOnMainScreen, 0))
 
 
         TalneVioApp.MainForm.UpdateProgressBar(15)

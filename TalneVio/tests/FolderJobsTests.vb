@@ -38,25 +38,33 @@ Public Class FolderJobsTests
         CType(EventHandlerTests.Member(f, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Save and Close").PerformClick()
     End Sub
 
-    ' Above the Basic level the Properties folder still lists its property once View, Show Unapproved Deals and
-    ' Properties loads it again (the folder filled its list at the Basic level alone, and emptied the grid).
+    ' Above the Basic level the Properties, Transactions and To Do folders still list their rows once View, Show
+    ' Unapproved Deals and Properties loads them again (the folders filled their lists at the Basic level alone, and
+    ' emptied the grid).
     <Fact>
-    Public Sub PropertiesStayListedAboveBasicWhenShowUnapprovedLoadsThemAgain()
+    Public Sub FoldersStayListedAboveBasicWhenShowUnapprovedLoadsThemAgain()
         Dim userID As String = WindowsOpenTests.LogIn()
         Dim main As MainForm = ContactsFolderTests.ContactsFolder()
         Dim mark As String = "Unapproved " & userID
-        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(New ZallaLix.clsProperty With {.PropertyFileAsName = mark, .PropertyPrivate = "False"}))
-        Dim listed = Function() ContactsFolderTests.Rows(main).Where(Function(r) r.Cells("PropertyFileAsName").Text = mark).Count()
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = mark, .PropertyPrivate = "False"}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Assert.True((New SRBusinessLogic.SRBLDealBrokerage).SaveDealBrokerage(New ZallaLix.clsDealBrokerage With {.DealName = mark, .DealType_FK = "2", .DealBrokeragePropertyUC_FK = prop.PropertyUC, .DealBrokerageWhoEnteredUserLogin_FK = userID}))
+        Call (New SRBusinessLogic.SRBLToDos).SaveTodo(New ZallaLix.clsToDos With {.ToDoItemUC = CInt((New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio LLC")).GetNextUniqueCode("tblToDoItems", "ToDoItemUC", "", 0, False)), .Subject = mark, .WhoEntered = userID, .RelatedUsers = userID}, True)
+        Dim listed = Function() ContactsFolderTests.Rows(main).Where(Function(r) Enumerable.Range(0, CType(main.CurrentContentView, GridEXView).GridEX.RootTable.Columns.Count).Any(Function(c) r.Cells(c).Text = mark)).Count()
+        Dim seen As New List(Of String)
         ZallaLix.clsSYSATRAGlobal.SoftwareLevel = FenriLio.Enums.eSoftwareLevel.ePro
         Try
-            main.CurrentFolder = TalneVioApp.RootFolder.PropertiesFolder
-            Assert.Equal(1, listed())
-            CommandTests.MenuItem("&View", "Show Unapproved Deals and Properties").PerformClick()
-            Assert.Equal(1, listed())
+            For Each folder As ApplicationFolder In {TalneVioApp.RootFolder.PropertiesFolder, TalneVioApp.RootFolder.TransactionsFolder, TalneVioApp.RootFolder.ToDoFolder}
+                main.CurrentFolder = folder
+                seen.Add(folder.FolderName & " " & listed())
+                CommandTests.MenuItem("&View", "Show Unapproved Deals and Properties").PerformClick()
+                seen.Add(folder.FolderName & " " & listed())
+            Next
         Finally
             ZallaLix.clsSYSATRAGlobal.SoftwareLevel = 0
             CloseMainWindow(main, TalneVioApp.RootFolder.Folders.Cast(Of ApplicationFolder))
         End Try
+        Assert.Equal({"Properties 1", "Properties 1", "Transactions 1", "Transactions 1", "To Do 1", "To Do 1"}, seen)
     End Sub
 
     ' Two to-dos added by New are listed at once; one is opened by Open, its subject edited and saved; it is
