@@ -491,30 +491,9 @@ namespace Janus.Windows.Schedule.Tests
             var timer = (Timer)typeof(Schedule).GetField("currentTimeTimer", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(schedule);
             Assert.Equal(60000, timer.Interval);
         }
-    }
 
-    // Visible dates after other views, the in-place editor and the day-view slot layout.
-    public class ScheduleDatesAndEditingTests : IDisposable
-    {
+        // Visible dates after other views, the in-place editor and the day-view slot layout.
         const System.Reflection.BindingFlags Private = System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance;
-        readonly Form form = new Form();
-        readonly Schedule schedule = new Schedule();
-
-        public ScheduleDatesAndEditingTests()
-        {
-            form.ClientSize = new Size(640, 480);
-            schedule.Dock = DockStyle.Fill;
-            form.Controls.Add(schedule);
-            form.Show();
-            Application.DoEvents();
-        }
-
-        public void Dispose()
-        {
-            form.Dispose();
-        }
-
-        static DateTime Day(int d) { return new DateTime(2024, 3, d); }
 
         [Fact]
         public void DayViewDatesChangeAfterTheWeekViewWasShown()

@@ -7,16 +7,18 @@ Imports SRBusinessLogic
 ''' </summary>
 Public Class SRBLDocumentFromTemplateCreationTests
 
-    ' A contact's letter: the template's field codes are filled with the contact's names, the document is
-    ' saved under the template's folder and file name with the contact's number, and registered on the contact.
+    ' A contact's letter: the template's field codes are filled with the contact's names and role (none, whoever
+    ' last changed the contact), the document is saved under the template's folder and file name with the contact's
+    ' number, and registered on the contact.
     <Fact>
     Public Sub TemplateFilledForAContactIsSavedWithItsValues()
         SRBLCommissionsTests.UseStandIn()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dir)
-        File.WriteAllText(dir & "\Letter.dot", "Dear <</first name/>> <</Last Name/>>," & vbCrLf & "Sincerely")
+        File.WriteAllText(dir & "\Letter.dot", "Dear <</first name/>> <</Last Name/>>," & vbCrLf & "Role: <</Role Description/>>" & vbCrLf & "Sincerely")
         Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Nora", .LastName = "Quill", .FileAs = "Quill, Nora"}
         Dim contactUC As Integer = (New SRBLAddressBook).SaveContactInfo("", contact)
+        Assert.True((New SRBLAddressBook).UpdateContactInfo("editor", contact))
         Dim template As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplatePath = "Letter.dot", .DocTemplateDescription = "Letter",
             .DocTemplateTableUC_FK = CStr(FenriLio.Enums.eTables.eContactTable), .DocTemplateIsCreatable = "True", .DocTemplateCreateUseCodes = "True",
             .DocTemplateCreateDirectory = "Letters", .DocTemplateCreateFileName = "Letter.doc", .DocTemplateCreateDescription = "Letter",
@@ -26,30 +28,8 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Dim creation As New SRBLDocumentFromTemplateCreation
         Assert.True(creation.NewDocumentFromTemplate("agent", dir, dir, CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable,
             CStr(contactUC), "Letter to Nora", True, False, False))
-        Assert.Equal("Dear Nora Quill," & vbCrLf & "Sincerely", File.ReadAllText(dir & "\Letters\Letter" & contactUC & ".doc"))
+        Assert.Equal("Dear Nora Quill," & vbCrLf & "Role: " & vbCrLf & "Sincerely", File.ReadAllText(dir & "\Letters\Letter" & contactUC & ".doc"))
         Assert.Equal(1L, creation.NumCopiesOfCreatedTemplateOnRecord(CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable, contactUC))
-    End Sub
-
-    ' The contact's role description is not the user who last changed the contact: a contact changed by another
-    ' user and holding no role gives an empty role.
-    <Fact>
-    Public Sub RoleDescriptionIsNotTheUserWhoLastChangedTheContact()
-        SRBLCommissionsTests.UseStandIn()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(dir)
-        File.WriteAllText(dir & "\Role.dot", "Role: <</Role Description/>>.")
-        Dim contact As New ZallaLix.clsAddressBookIndividual With {.FirstName = "Rhea", .LastName = "Role", .FileAs = "Role, Rhea"}
-        Dim contactUC As Integer = (New SRBLAddressBook).SaveContactInfo("", contact)
-        Assert.True((New SRBLAddressBook).UpdateContactInfo("editor", contact))
-        Dim template As New ZallaLix.clsDocTemplate With {.DocTemplateUC = "0", .DocTemplatePath = "Role.dot", .DocTemplateDescription = "Role",
-            .DocTemplateTableUC_FK = CStr(FenriLio.Enums.eTables.eContactTable), .DocTemplateIsCreatable = "True", .DocTemplateCreateUseCodes = "True",
-            .DocTemplateCreateDirectory = "Roles", .DocTemplateCreateFileName = "Role.doc", .DocTemplateCreateDescription = "Role",
-            .DocTemplateCreateAllowMoreThanOneCopy = "True", .DocTemplateCreateMergedLabelDocument = "False"}
-        Assert.True((New SRBLDocTemplate).SaveDocTemplate(template))
-
-        Assert.True((New SRBLDocumentFromTemplateCreation).NewDocumentFromTemplate("agent", dir, dir, CLng(template.DocTemplateUC), FenriLio.Enums.eTables.eContactTable,
-            CStr(contactUC), "Role", True, False, False))
-        Assert.Equal("Role: .", File.ReadAllText(dir & "\Roles\Role" & contactUC & ".doc"))
     End Sub
 
     ' One merged document for two contacts: each record's letter follows the last in the one saved file.
