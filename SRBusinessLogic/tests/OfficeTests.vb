@@ -103,6 +103,8 @@ Public Class SRBLExcelImportTests
     <Fact>
     Public Sub RoleDescriptionIsNotStoredAsTheContactsModifier()
         SRBLCommissionsTests.UseStandIn()
+        ' The import rejects a row while Err holds an error; one rethrown in an earlier test on this thread is not ours.
+        Err.Clear()
         Dim mark As String = "Role" & New Random().Next(100000, 999999)
         Assert.True(Import(FenriLio.Enums.eTables.eContactTable, "First Name,Last Name,Role Description", "Rita," & mark & ",Buyer"))
         Assert.Equal("", SRBusinessLogic.Global.Functions.Misc.GetDataTable("SELECT ABookWhoEdit FROM tblAddressBook WHERE ABookLastName = '" & mark & "'").Rows(0)(0) & "")
