@@ -90,9 +90,9 @@ Public Class SRNetworkSetupApp
                 reg.RegistryWriteKey("Database", "NetworkServer", loc, False)
                 'write the xml file
                 ConfigFunctions.m_ConfigFilePath = configfilepath
-                ' The data source is this machine's name plus the instance, for example
-                ' PC1\RealEstate2002.
-                config.writeXMLFile(configfilepath, "RealEstate2002", "sa", "YOUR_SA_PASSWORD", mApplication.GetComputerName() & "\" & "RealEstate2002")
+                ' The data source is this machine's name plus the instance the database is unpacked on
+                ' below, for example PC1\TALNEVIO.
+                config.writeXMLFile(configfilepath, "RealEstate2002", "sa", "YOUR_SA_PASSWORD", mApplication.GetComputerName() & "\" & "TALNEVIO")
                 'unpack the database
                 mApplication.UnpackDatabase(loc, "(local)\TALNEVIO", "sa", "YOUR_SA_PASSWORD")
             ElseIf s = "client" Then

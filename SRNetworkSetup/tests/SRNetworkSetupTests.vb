@@ -208,7 +208,7 @@ Public Class SRNetworkSetupTests
             Assert.Empty(seen)
             ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath = (New RalneTo.SRCRegEdit("TalneVio LLC", "TalneVio")).RegistryReadNetworkServer()
             Assert.Equal(folder & "\bin\", ZallaLix.SYSATRAConfigFunctions.m_ConfigFilePath)
-            Assert.Equal(Environment.MachineName & "\RealEstate2002", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True))
+            Assert.Equal(Environment.MachineName & "\TALNEVIO", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Server", True, True))
             Assert.Equal("RealEstate2002", ZallaLix.SYSATRAConfigFunctions.SRConfigReadKey("Database", True, True))
             Using connection As New SqlClient.SqlConnection("Data Source=127.0.0.1," & port & ";Initial Catalog=RealEstate2002;User ID=sa;Password=sa;Pooling=false")
                 connection.Open()
