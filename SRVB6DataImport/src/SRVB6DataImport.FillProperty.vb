@@ -130,7 +130,8 @@ Partial Public Class SRVB6DataImport
             .PropertyWhoEnteredUserLogin_FK = dr("WhoEntered") & ""
             .PropertyWhoModifiedUserLogin_FK = dr("WhoEdit") & ""
 
-            ' Only the exact texts "Sale", "Financing", "Leasing" and "Management" create a deal.
+            ' Only the exact texts "Sale", "Financing", "Leasing" and "Management" create a deal;
+            ' a row of any other deal type imports the property without one.
             ' "Management" also produces a leasing deal named "Leasing 1", with the same creator
             ' source and lead setting as "Leasing". dtype, set here, later decides which deal's
             ' schedule collection gets each date entry.
@@ -286,17 +287,19 @@ Partial Public Class SRVB6DataImport
 
             ' Every imported deal is marked approved and takes the property's private and deleted
             ' flags.
-            Deal.ApprovalStatus = eApprovalStatus.eApp
-            Deal.IsPrivate = .PropertyPrivate
-            Deal.Deleted = .PropertyDeleted
+            If Not Deal Is Nothing Then
+                Deal.ApprovalStatus = eApprovalStatus.eApp
+                Deal.IsPrivate = .PropertyPrivate
+                Deal.Deleted = .PropertyDeleted
 
-            Deal.DealType_FK = dtype
+                Deal.DealType_FK = dtype
 
-            Deal.FileNumber = dr("FileNumber") & ""
+                Deal.FileNumber = dr("FileNumber") & ""
+            End If
 
 
             ' Salesperson, Originator and Placer are handled the same way. The old ID is looked up
-            ' as a quoted SalespersonID in Users. The person is attached to both the deal and the
+            ' as a quoted SalespersonID in Users. The person is attached to the deal, if any, and the
             ' property under the matching role, and only when the lookup gives a nonzero ID.
             If (dr("Salesperson") & "") <> "" Then
                 dealrelatedsalespeople = New clsDealRelatedSalespeople
@@ -307,7 +310,7 @@ Partial Public Class SRVB6DataImport
                 dealrelatedsalespeople.DealRelatedSalespeopleSalespeopleTypeUC_FK = _
                 GetUC(eLogicalLookupTables.etblSalespeopleTypes, "Salesperson")
 
-                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 Then
+                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 AndAlso Not Deal Is Nothing Then
                     Deal.DealRelatedSalespeopleCollection.Add(dealrelatedsalespeople)
                 End If
 
@@ -333,7 +336,7 @@ Partial Public Class SRVB6DataImport
                 dealrelatedsalespeople.DealRelatedSalespeopleSalespeopleTypeUC_FK = _
                 GetUC(eLogicalLookupTables.etblSalespeopleTypes, "Originator")
 
-                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 Then
+                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 AndAlso Not Deal Is Nothing Then
                     Deal.DealRelatedSalespeopleCollection.Add(dealrelatedsalespeople)
                 End If
 
@@ -358,7 +361,7 @@ Partial Public Class SRVB6DataImport
                 dealrelatedsalespeople.DealRelatedSalespeopleSalespeopleTypeUC_FK = _
                 GetUC(eLogicalLookupTables.etblSalespeopleTypes, "Placer")
 
-                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 Then
+                If Val(dealrelatedsalespeople.DealRelatedSalespeopleABookUniqueCode_FK) <> 0 AndAlso Not Deal Is Nothing Then
                     Deal.DealRelatedSalespeopleCollection.Add(dealrelatedsalespeople)
                 End If
 
@@ -455,13 +458,13 @@ Partial Public Class SRVB6DataImport
 
             ' The main contact is added to the deal only and flagged as main. The property already
             ' holds it as PropertyMainContactABookUC_FK. Secondary, other, leasing-agent and extra
-            ' contacts go to both the deal and the property.
+            ' contacts go to the deal, if any, and the property.
             If Val(dr("MainContactID") & "") <> 0 Then
                 dealrelatedcontact = New clsDealRelatedContact
                 dealrelatedcontact.DealRelatedContactsABookUC_FK = GetSRNetID("Contacts", dr("MainContactID") & "", "UniqueCode")
                 dealrelatedcontact.DealRelatedContactsDescription_FK = GetUC(eLogicalLookupTables.etblMainContactDescriptions, "Main Contact")
                 dealrelatedcontact.DealRelatedContactsIsMain = True
-                If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 Then
+                If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 AndAlso Not Deal Is Nothing Then
                     Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
                 End If
             End If
@@ -471,7 +474,7 @@ Partial Public Class SRVB6DataImport
                 dealrelatedcontact.DealRelatedContactsABookUC_FK = GetSRNetID("Contacts", dr("ManagerContactID") & "", "UniqueCode")
                 dealrelatedcontact.DealRelatedContactsDescription_FK = GetUC(eLogicalLookupTables.etblMainContactDescriptions, "Secondary Contact")
                 If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 Then
-                    Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
+                    If Not Deal Is Nothing Then Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
                     newrelatedcontact = New clsRelatedContact
                     newrelatedcontact.ContactUniqueCode = dealrelatedcontact.DealRelatedContactsABookUC_FK
                     newrelatedcontact.ContactDescription = "Secondary Contact"
@@ -484,7 +487,7 @@ Partial Public Class SRVB6DataImport
                 dealrelatedcontact.DealRelatedContactsABookUC_FK = GetSRNetID("Contacts", dr("PartnerContactID") & "", "UniqueCode")
                 dealrelatedcontact.DealRelatedContactsDescription_FK = GetUC(eLogicalLookupTables.etblMainContactDescriptions, "Other Contact")
                 If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 Then
-                    Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
+                    If Not Deal Is Nothing Then Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
                     newrelatedcontact = New clsRelatedContact
                     newrelatedcontact.ContactUniqueCode = dealrelatedcontact.DealRelatedContactsABookUC_FK
                     newrelatedcontact.ContactDescription = "Other Contact"
@@ -502,7 +505,7 @@ Partial Public Class SRVB6DataImport
                 GetUC(eLogicalLookupTables.etblMainContactDescriptions, "Leasing Agent")
 
                 If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 Then
-                    Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
+                    If Not Deal Is Nothing Then Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
                     newrelatedcontact = New clsRelatedContact
                     newrelatedcontact.ContactUniqueCode = dealrelatedcontact.DealRelatedContactsABookUC_FK
                     newrelatedcontact.ContactDescription = "Leasing Agent"
@@ -526,7 +529,7 @@ Partial Public Class SRVB6DataImport
                     GetUC(eLogicalLookupTables.etblMainContactDescriptions, dt.Rows(i)("Description") & "")
 
                     If Val(dealrelatedcontact.DealRelatedContactsABookUC_FK) <> 0 Then
-                        Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
+                        If Not Deal Is Nothing Then Deal.DealRelatedContactCollection.Add(dealrelatedcontact)
                         newrelatedcontact = New clsRelatedContact
                         newrelatedcontact.ContactUniqueCode = dealrelatedcontact.DealRelatedContactsABookUC_FK
                         newrelatedcontact.ContactDescription = dt.Rows(i)("Description") & ""
