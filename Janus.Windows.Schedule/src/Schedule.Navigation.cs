@@ -656,7 +656,7 @@ namespace Janus.Windows.Schedule
                 appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(new ScheduleFormatStyle(this, PredefinedStyle.None));
                 appointmentCalendarItem.GetFormatStyle().ForeColor = foreColor;
-                this.dateItems.Add(appointmentCalendarItem);
+                this.dateItems._Insert(appointmentCalendarItem, 0, this.dateItems.Count - 1, this.dateItems.Count);
                 this.InvalidateDates();
                 return;
             }
@@ -682,7 +682,7 @@ namespace Janus.Windows.Schedule
             {
                 appointmentCalendarItem = new DayColumn(date.Date);
                 appointmentCalendarItem.SetFormatStyle(style);
-                this.dateItems.Add(appointmentCalendarItem);
+                this.dateItems._Insert(appointmentCalendarItem, 0, this.dateItems.Count - 1, this.dateItems.Count);
                 this.InvalidateDates();
                 return;
             }

@@ -543,6 +543,21 @@ namespace Janus.Windows.Schedule.Tests
             early[2] = new ScheduleAppointment(Day(4).AddHours(1), Day(4).AddHours(1.5), "B");
             Assert.True((bool)typeof(Schedule).GetMethod("CanOccupie", Private).Invoke(schedule, new object[] { early, a, Day(4) }));
         }
+
+        [Fact]
+        public void DateStyledBeforeAnotherIsFoundWhenStyledAgain()
+        {
+            // Nothing public reads the styled dates back; they are counted in the Schedule's own list.
+            var styled = (System.Collections.ICollection)typeof(Schedule).GetField("dateItems", Private).GetValue(schedule);
+            int before = styled.Count;
+            schedule.SetDateForeColor(Day(20), Color.Red);
+            schedule.SetDateForeColor(Day(10), Color.Red);
+            schedule.SetDateForeColor(Day(10), Color.Blue);
+            schedule.SetDateFormatStyle(Day(5), new ScheduleFormatStyle());
+            schedule.SetDateFormatStyle(Day(5), new ScheduleFormatStyle());
+            Assert.Equal(before + 3, styled.Count);
+        }
+
     }
 
     // Day ranges, field binding and stored filters of the Schedule.
