@@ -96,14 +96,14 @@ namespace Janus.Windows.Schedule
 			}
 		}
 		/// <summary>
-		/// Removal through IList takes the appointment out of items only. sortedItems and the
-		/// schedule are left untouched.
+		/// Removal through IList goes through Remove, so sortedItems, the stored indexes and the
+		/// schedule follow.
 		/// </summary>
 		void IList.Remove(object obj)
 		{
 			if (items.Contains(obj))
 			{
-				items.Remove(obj);
+				this.Remove((ScheduleAppointment)obj);
 			}
 		}
 		void IList.Insert(int index, object obj)

@@ -558,6 +558,16 @@ namespace Janus.Windows.Schedule.Tests
             Assert.Equal(before + 3, styled.Count);
         }
 
+        [Fact]
+        public void AppointmentRemovedThroughIListNoLongerShows()
+        {
+            ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
+            schedule.Appointments.Add(a);
+            schedule.Appointments.Add(new ScheduleAppointment(Day(4).AddHours(13), Day(4).AddHours(14), "B"));
+            ((System.Collections.IList)schedule.Appointments).Remove(a);
+            Assert.Equal(new[] { Day(4).AddHours(13) }, StartsOn(Day(4)));
+        }
+
     }
 
     // Day ranges, field binding and stored filters of the Schedule.
