@@ -234,7 +234,7 @@ namespace Janus.Windows.Schedule
 					this.dataMemberMapping = value;
 					if (this.Schedule != null)
 					{
-						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.Field.Equals(this))
+						if (this.Schedule.FilterConditionApplied != null && this.Schedule.FilterConditionApplied.ReferenceColumnOf(this))
 							this.Schedule.ResetFilterCondition();
 						this.Schedule.RebindFields();
 					}
@@ -251,7 +251,7 @@ namespace Janus.Windows.Schedule
 			try
 			{
 				if (this.Schedule != null)
-					return this.Schedule.DataManager.GetItemProperties().Find(dataMember, true);
+					return this.Schedule.DataManager.GetItemProperties().Find(this.DataMember, true);
 			}
 			catch
 			{

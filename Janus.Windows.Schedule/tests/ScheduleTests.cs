@@ -568,6 +568,27 @@ namespace Janus.Windows.Schedule.Tests
             Assert.Equal(new[] { Day(4).AddHours(13) }, StartsOn(Day(4)));
         }
 
+        [Fact]
+        public void MappedFieldResetsItsFilterAndReadsTheMappedMember()
+        {
+            System.Data.DataTable table = new System.Data.DataTable("tblCalendarItems");
+            table.Columns.Add("StartDateTime", typeof(DateTime));
+            table.Columns.Add("EndDateTime", typeof(DateTime));
+            table.Rows.Add(Day(4).AddHours(9), Day(4).AddHours(10));
+            schedule.StartTimeMember = "StartDateTime";
+            schedule.EndTimeMember = "EndDateTime";
+            ScheduleField field = new ScheduleField("Start");
+            schedule.Fields.Add(field);
+            schedule.DataSource = table;
+            // A group filter with the field in a child condition (applied as a copy: only a copy's
+            // children find their schedule) is reset when the field's mapping changes.
+            ScheduleFilterCondition all = new ScheduleFilterCondition();
+            all.AddCondition(new ScheduleFilterCondition(field, ConditionOperator.Equal, "x"));
+            schedule.FilterCondition = (ScheduleFilterCondition)all.Clone();
+            field.DataMemberMapping = DataMemberMapping.StartTimeMember;
+            Assert.Null(schedule.FilterCondition);
+            Assert.Equal(TypeCode.DateTime, field.TypeCode);
+        }
     }
 
     // Day ranges, field binding and stored filters of the Schedule.
