@@ -564,7 +564,7 @@ namespace Janus.Windows.TimeLine
                     {
                         throw new InvalidOperationException("Can't use a stored filter of another TimeLine");
                     }
-                    if (!value.FilterCondition.IsValidForTimeLine(this))
+                    if (value.FilterCondition != null && !value.FilterCondition.IsValidForTimeLine(this))
                     {
                         throw new InvalidOperationException("FilterCondition should contain the same number of conditions as the number of levels in the TimeLine");
                     }

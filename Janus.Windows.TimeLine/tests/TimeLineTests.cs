@@ -270,6 +270,13 @@ public class TimeLineTests : IDisposable
         timeLine.RemoveFilter();
         Redraw();
         Assert.Equal(4, timeLine.Items.Count);
+
+        // A stored filter with no condition yet filters nothing.
+        TimeLineStoredFilter empty = new TimeLineStoredFilter();
+        timeLine.StoredFilters.Add(empty);
+        timeLine.FilterCondition = empty;
+        Redraw();
+        Assert.Equal(4, timeLine.Items.Count);
     }
 
     // True when some pixel of the item's row, over its first day, is drawn red.
