@@ -248,8 +248,8 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// Empties the list without per-item callbacks. OnClearComplete still clears every item's
-		/// owner but sends no Clear notification.
+		/// Empties the list without per-item callbacks. OnClear still clears every item's owner,
+		/// but OnClearComplete sends no Clear notification.
 		/// </summary>
 		internal void DoSetDirtyProperty()
 		{
@@ -311,16 +311,22 @@ namespace Janus.Windows.TimeLine
 		}
 
 		/// <summary>
-		/// Clears the collection.
+		/// Unlinks the items while the list still holds them.
 		/// </summary>
-		protected override void OnClearComplete()
+		protected override void OnClear()
 		{
 			foreach (Janus.Windows.TimeLine.TimeLineItem item in this.List)
 			{
 				item.indexInCollection = -1;
 				item.list = null;
 			}
+		}
 
+		/// <summary>
+		/// Clears the collection.
+		/// </summary>
+		protected override void OnClearComplete()
+		{
 			// Skipped when the clear comes from DoSetDirtyProperty, which sets allowUpdate to
 			// false.
 			if (allowUpdate)

@@ -279,6 +279,16 @@ public class TimeLineTests : IDisposable
         Assert.Equal(4, timeLine.Items.Count);
     }
 
+    // An item the filter leaves out is no longer the TimeLine's.
+    [Fact]
+    public void AnItemTheFilterLeavesOutIsNoLongerTheTimeLines()
+    {
+        TimeLineItem plan = Item("Plan");
+        timeLine.FilterCondition = new TimeLineFilterCondition(team, ConditionOperator.Equal, "Works");
+        Assert.Null(plan.TimeLine);
+        Assert.Equal(-1, plan.Index);
+    }
+
     // True when some pixel of the item's row, over its first day, is drawn red.
     private bool DrawnRed(Bitmap bitmap, string text, int x)
     {
