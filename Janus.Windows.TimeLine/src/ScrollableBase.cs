@@ -767,8 +767,8 @@ namespace Janus.Windows.TimeLine
 				if (this.m_VerticalScrollBar != value)
 				{
 					this.m_VerticalScrollBar = value;
-					// Only VerticalScrollBar sets ScrollBars; Never maps to None, and that also
-					// hides the horizontal bar in PerformMetrics.
+					// Only VerticalScrollBar sets ScrollBars; Never maps to Horizontal, so the
+					// horizontal bar still follows HorizontalScrollBar in PerformMetrics.
 					switch (this.m_VerticalScrollBar)
 					{
 						case Janus.Windows.TimeLine.VerticalScrollBar.Always:
@@ -783,7 +783,7 @@ namespace Janus.Windows.TimeLine
 						}
 						case Janus.Windows.TimeLine.VerticalScrollBar.Never:
 						{
-							this.SetScrollBars(ScrollBars.None);
+							this.SetScrollBars(ScrollBars.Horizontal);
 							break;
 						}
 					}

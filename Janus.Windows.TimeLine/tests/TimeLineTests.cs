@@ -289,6 +289,17 @@ public class TimeLineTests : IDisposable
         Assert.Equal(-1, plan.Index);
     }
 
+    // With the vertical bar never shown, the horizontal bar still follows its own setting.
+    [Fact]
+    public void TheHorizontalBarShowsAlsoWhenTheVerticalBarIsNever()
+    {
+        timeLine.HorizontalScrollBar = HorizontalScrollBar.Always;
+        timeLine.VerticalScrollBar = VerticalScrollBar.Never;
+        foreach (Control child in timeLine.Controls)
+            if (child is Panel)
+                Assert.True(child.Controls[0].Visible);
+    }
+
     // True when some pixel of the item's row, over its first day, is drawn red.
     private bool DrawnRed(Bitmap bitmap, string text, int x)
     {
