@@ -1117,7 +1117,7 @@ namespace Janus.Windows.TimeLine
 					int numDaysInMonth = DateTime.DaysInMonth(FirstDate.Year, FirstDate.Month);
 					if (upperDateMiddle.Month != firstDate.Month || upperDateMiddle.Year != firstDate.Year)
 					{
-						columnWidth -= (((float)((firstDate.Year - upperDateMiddle.Year) * 12)) * intervalWidth) / (int)BottomTier.Interval;
+						columnWidth -= (((float)((firstDate.Year - upperDateMiddle.Year) * 12)) * intervalWidth) / bottomTier.Count;
 						columnWidth -= ((float)(firstDate.Month - upperDateMiddle.Month) * intervalWidth) / bottomTier.Count;
 					}
 					columnWidth -= (firstDate.Day - 1) * ((float)intervalWidth / numDaysInMonth) / BottomTier.Count;

@@ -300,6 +300,28 @@ public class TimeLineTests : IDisposable
                 Assert.True(child.Controls[0].Visible);
     }
 
+    // On a scale of five-month steps whose first step began the year before, the grid lines fall
+    // on the steps' starts: the first one after the left edge on the first of March.
+    [Fact]
+    public void GridLinesOfFiveMonthStepsFallOnTheStepsStarts()
+    {
+        timeLine.SuspendTimescaleValidation();
+        timeLine.BottomTier.Interval = TimeLineInterval.Month;
+        timeLine.BottomTier.Count = 5;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
+        timeLine.ResumeTimescaleValidation();
+        timeLine.FirstDate = new DateTime(2026, 1, 1);
+        timeLine.GridLines = GridLines.Vertical;
+        timeLine.GridLineColor = Color.Red;
+        Redraw();
+        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
+        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
+        int y = timeLine.Height - 20, x = 5;
+        while (bitmap.GetPixel(x, y).ToArgb() != Color.Red.ToArgb())
+            x++;
+        Assert.InRange(timeLine.GetDateTimeAt(x, y), new DateTime(2026, 2, 25), new DateTime(2026, 3, 5));
+    }
+
     // True when some pixel of the item's row, over its first day, is drawn red.
     private bool DrawnRed(Bitmap bitmap, string text, int x)
     {
