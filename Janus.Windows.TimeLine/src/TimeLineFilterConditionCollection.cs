@@ -106,7 +106,7 @@ namespace Janus.Windows.TimeLine
 		/// </summary>
 		public TimeLineFilterConditionCollection(TimeLineFilterCondition owner)
 		{
-			filterCondition = owner;
+			this.owner = owner;
 		}
 
 		#endregion
@@ -135,10 +135,8 @@ namespace Janus.Windows.TimeLine
 
             TimeLineFilterCondition filter = (TimeLineFilterCondition)value;
 
-            // Children are linked back only once the collection has an owner. A collection that
-            // has never been given one through SetOwner, including the one each constructor
-            // creates, leaves ownerCollection null, so the child's TimeLine and ParentCondition
-            // lookups find nothing.
+            // Children are linked back only once the collection has an owner, which the
+            // constructor and SetOwner give it.
             if (owner != null)
             {
 				filter.ownerCollection = this;

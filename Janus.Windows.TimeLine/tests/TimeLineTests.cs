@@ -511,6 +511,7 @@ public class TimeLineTests : IDisposable
         works.Field = team;
         works.Value1 = "Works";
         works.AddCondition(LogicalOperator.And, new TimeLineFilterCondition(title, ConditionOperator.Equal, "Test"));
+        Assert.Same(works, ((IJanusFilterCondition)works.Conditions[0]).ParentCondition);
         timeLine.FilterCondition = works;
         Redraw();
         Assert.Equal(1, timeLine.Items.Count);
