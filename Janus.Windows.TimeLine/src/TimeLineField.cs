@@ -201,7 +201,7 @@ namespace Janus.Windows.TimeLine
 				// The lookup ignores case, and any failure while reaching the list manager yields
 				// null, the same as a missing property.
 				if (TimeLine != null)
-					return TimeLine.GetListManager().GetItemProperties().Find(dataMember, true);
+					return TimeLine.GetListManager().GetItemProperties().Find(DataMember, true);
 			}
 			catch { return null; }
 

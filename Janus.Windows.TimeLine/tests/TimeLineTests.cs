@@ -570,4 +570,16 @@ public class TimeLineTests : IDisposable
         Assert.True(red);
         Assert.False(blue);
     }
+
+    // A field mapped to the start member converts a condition's value typed as text to a date.
+    [Fact]
+    public void AConditionOnAFieldMappedToTheStartMemberGetsADateValue()
+    {
+        TimeLineField start = new TimeLineField();
+        start.DataMemberMapping = DataMemberMapping.StartTimeMember;
+        timeLine.Fields.Add(start);
+        TimeLineFilterCondition after = new TimeLineFilterCondition(start, ConditionOperator.GreaterThan, "2026-03-03");
+        typeof(TimeLineFilterCondition).GetMethod("UpdateConditionsValues", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(after, null);
+        Assert.Equal(new DateTime(2026, 3, 3), after.Value1);
+    }
 }
