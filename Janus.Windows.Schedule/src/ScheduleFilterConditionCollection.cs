@@ -53,13 +53,14 @@ namespace Janus.Windows.Schedule
             }
         }
         /// <summary>
-        /// The condition argument only passes through the modify check and is never stored.
-        /// OwnerCondition has to be assigned separately.
+        /// The condition passes through the modify check and becomes the owner condition, through
+        /// which the children find their schedule.
         /// </summary>
         internal ScheduleFilterConditionCollection(ScheduleFilterCondition condition)
         {
             ValidateConditionForAdd(condition);
             m_conditions = new ArrayList();
+            m_ownerCondition = condition;
         }
         public void Remove(ScheduleFilterCondition condition)
         {

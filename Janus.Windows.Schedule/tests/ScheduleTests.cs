@@ -580,11 +580,11 @@ namespace Janus.Windows.Schedule.Tests
             ScheduleField field = new ScheduleField("Start");
             schedule.Fields.Add(field);
             schedule.DataSource = table;
-            // A group filter with the field in a child condition (applied as a copy: only a copy's
-            // children find their schedule) is reset when the field's mapping changes.
+            // A group filter with the field in a child condition is reset when the field's mapping
+            // changes.
             ScheduleFilterCondition all = new ScheduleFilterCondition();
             all.AddCondition(new ScheduleFilterCondition(field, ConditionOperator.Equal, "x"));
-            schedule.FilterCondition = (ScheduleFilterCondition)all.Clone();
+            schedule.FilterCondition = all;
             field.DataMemberMapping = DataMemberMapping.StartTimeMember;
             Assert.Null(schedule.FilterCondition);
             Assert.Equal(TypeCode.DateTime, field.TypeCode);
