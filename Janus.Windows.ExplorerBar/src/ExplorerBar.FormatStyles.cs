@@ -832,7 +832,7 @@ namespace Janus.Windows.ExplorerBar
                 // of 280 goes 300, 292, 284, 276, so scrollPosition grows by 3.
                 int bt = rec.Bottom;
                 int offs = scrollPosition;
-                while (bt > innerBounds.Bottom || scrollPosition == scrollBar.Maximum)
+                while (bt > innerBounds.Bottom && offs < scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;
@@ -877,7 +877,7 @@ namespace Janus.Windows.ExplorerBar
             {
                 int bt = item.Bounds.Bottom;
                 int offs = scrollPosition;
-                while (bt > innerBounds.Bottom || scrollPosition == scrollBar.Maximum)
+                while (bt > innerBounds.Bottom && offs < scrollBar.Maximum)
                 {
                     bt -= 8;
                     offs++;

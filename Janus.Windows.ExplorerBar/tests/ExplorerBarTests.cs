@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using System.IO;
+using System.Threading;
 using System.Windows.Forms;
 using Janus.Windows.ExplorerBar;
 using Xunit;
@@ -210,6 +211,24 @@ namespace Janus.Windows.ExplorerBar.Tests
             Assert.True(bar.Key(Keys.Tab | Keys.Shift));
             Assert.True(bar.Key(Keys.Tab | Keys.Shift));
             Assert.True(last.Focused);
+        }
+
+        [Fact]
+        public void EnsureVisibleReturnsOnABarScrolledToItsLastStep()
+        {
+            // Showing Places scrolls a bar two scroll steps high to its last step; made lower, it
+            // leaves a trailing group with neither caption nor items below the view.
+            ExplorerBarGroup notes = new ExplorerBarGroup("Notes");
+            notes.ShowGroupCaption = false;
+            bar.Groups.Add(notes);
+            bar.Height = 14;
+            Paint();
+            bar.EnsureVisible(places);
+            bar.Height = 12;
+            Paint();
+            Thread ensure = new Thread(() => bar.EnsureVisible(notes)) { IsBackground = true };
+            ensure.Start();
+            Assert.True(ensure.Join(5000));
         }
     }
 }
