@@ -254,7 +254,7 @@ namespace Janus.Windows.ButtonBar
         /// </summary>
         private ButtonBarGroup GetNextVisibleGroup()
         {
-            for (int i = activeGroup.Index + 1; i < groups.Count; i++)
+            for (int i = (activeGroup == null) ? groups.Count : activeGroup.Index + 1; i < groups.Count; i++)
             {
                 if (groups[i].Visible)
                 {

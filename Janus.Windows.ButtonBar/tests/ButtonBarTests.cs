@@ -194,5 +194,30 @@ namespace Janus.Windows.ButtonBar.Tests
             Assert.Same(layout, other.CurrentLayout);
             Assert.Equal(Janus.Windows.ButtonBar.BorderStyle.Flat, other.BorderStyle);
         }
+
+        [Fact]
+        public void AFlatBarWithScrollButtonsBelowLaysOutGroupsWhenNoneIsSelected()
+        {
+            // A hidden group added to an empty bar leaves no group selected.
+            bar.Groups.Clear();
+            bar.ScrollLocation = ScrollLocation.RightBottom;
+            bar.GroupAppearance = GroupAppearance.Flat;
+            ButtonBarGroup archive = new ButtonBarGroup("Archive");
+            archive.Visible = false;
+            bar.Groups.Add(archive);
+            // A layout failure is shown in a message box; close any such box and note it.
+            bool boxShown = false;
+            Timer closer = new Timer { Interval = 200 };
+            closer.Tick += (s, e) =>
+            {
+                foreach (Form open in new System.Collections.ArrayList(Application.OpenForms))
+                    if (open != form) { boxShown = true; open.Close(); }
+            };
+            closer.Start();
+            Paint();
+            closer.Dispose();
+            Assert.Null(bar.SelectedGroup);
+            Assert.False(boxShown);
+        }
     }
 }
