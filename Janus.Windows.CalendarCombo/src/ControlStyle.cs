@@ -70,12 +70,11 @@ namespace Janus.Windows.CalendarCombo
 		}
 
 		/// <summary>
-		/// The button appearance default checked here is Regular, while the field and its
-		/// DefaultValue attribute use Light3D, so a fresh instance reports itself as modified.
+		/// Compares each setting with the default that its field and DefaultValue attribute declare.
 		/// </summary>
 		internal bool IsModified()
 		{
-			if (buttonAppearance != ButtonAppearance.Regular)
+			if (buttonAppearance != ButtonAppearance.Light3D)
                 return true;
 			if (hoverBlend != .667f)
 				return true;
@@ -89,10 +88,9 @@ namespace Janus.Windows.CalendarCombo
 		/// </summary>
 		public void Reset()
 		{
-			// Sets the field directly, so no change notification is raised for the appearance.
-			buttonAppearance = ButtonAppearance.Regular;
-			hoverBlend = .667f;
-			hoverSelectedBlend = .5f;
+			ButtonAppearance = ButtonAppearance.Light3D;
+			HoverBlend = .667f;
+			HoverSelectedBlend = .5f;
             ResetControlColor();
             ResetControlTextColor();
             ResetHoverBaseColor();
@@ -305,13 +303,9 @@ namespace Janus.Windows.CalendarCombo
 			}
 		}
 
-        /// <summary>
-        /// Assigns the field directly, so unlike the other resets it raises no change notification
-        /// and keeps the hover pen.
-        /// </summary>
         public void ResetHoverBlendColor()
         {
-            this.hoverBlendColor = SystemColors.Window;
+            this.HoverBlendColor = SystemColors.Window;
         }
 
         public bool ShouldSerializeHoverBlendColor()

@@ -226,5 +226,24 @@ namespace Janus.Windows.CalendarCombo.Tests
             Invoke(combo, "ProcessDialogKey", Keys.Control | Keys.V);
             Assert.Equal(new DateTime(2026, 4, 1), combo.Value);
         }
+
+        [Fact]
+        public void ResettingTheButtonsStyleRestoresItsDefaultsAndRepaints()
+        {
+            ControlStyle style = combo.ButtonsStyle;
+            int invalidated = 0;
+            combo.Invalidated += (sender, e) => invalidated++;
+            foreach (Action change in new Action[] { () => style.ButtonAppearance = ButtonAppearance.Flat,
+                () => style.HoverBlend = .3f, () => style.HoverSelectedBlend = .3f, () => style.HoverBlendColor = Color.Red })
+            {
+                change();
+                Application.DoEvents();
+                invalidated = 0;
+                style.Reset();
+                Assert.True(invalidated > 0);
+            }
+            Assert.Equal(ButtonAppearance.Light3D, style.ButtonAppearance);
+            Assert.Equal(SystemColors.Window, style.HoverBlendColor);
+        }
     }
 }
