@@ -33,8 +33,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
         Dim PictureHeight1 As Long
         Dim PictureLeftMargin As Long
         Dim PictureTopMargin As Long
-        Dim pictureWidthRel As Long
-        Dim pictureHeightRel As Long
+        Dim pictureWidthRel As Double
+        Dim pictureHeightRel As Double
         Dim convert As Boolean
 
         Dim text As String
@@ -108,8 +108,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                         End If
                     Else
                         GetPictureSize(PicturePath, PictureWidth1, PictureHeight1, eScaleModeConstants.vbPixels)
-                        pictureWidthRel = PictureHeight1 / PictureWidth1
-                        pictureHeightRel = PictureWidth1 / PictureHeight1
+                        pictureWidthRel = PictureWidth1 / PictureHeight1
+                        pictureHeightRel = PictureHeight1 / PictureWidth1
                         ' Cleared so an unknown keyword leaves no size until the size form
                         ' runs.
                         pictureWidth = 0

@@ -79,6 +79,49 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Assert.InRange(width, 199.0, 201.0)
         Assert.InRange(height, 99.0, 101.0)
     End Sub
+
+    ' The Excel workbook, its sheet, the placeholder cell, its page set-up and its shapes in one, for the late-bound
+    ' calls of the sheet's picture code; AddPicture keeps the size it is given.
+    Public Class ExcelPictureCell
+        Public ActiveSheet, PageSetup, Shapes, Value As Object
+        Public Left, Top, LeftMargin, RightMargin, TopMargin, BottomMargin, Width, Height As Double
+        Public Orientation As Integer = 1
+        Public Sub New(ByVal text As String)
+            ActiveSheet = Me : PageSetup = Me : Shapes = Me : Value = text
+        End Sub
+        Public Sub AddPicture(ByVal file As String, ByVal link As Boolean, ByVal save As Boolean, ByVal l As Double, ByVal t As Double, ByVal w As Double, ByVal h As Double)
+            Width = w : Height = h
+        End Sub
+    End Class
+
+    ' A 400 x 300 logo placed in a sheet at half the page's width or height keeps its 4:3 shape. The picture code
+    ' is private and the Excel stand-in keeps no picture in the saved sheet, so it is called directly.
+    <Fact>
+    Public Sub SheetPictureAtHalfPageKeepsItsProportions()
+        SRBLCommissionsTests.UseStandIn()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N") & ".png")
+        Using picture As New System.Drawing.Bitmap(400, 300)
+            picture.Save(file)
+        End Using
+        Dim logo As String = "logo" & New Random().Next(100000, 999999)
+        Dim db As New ZallaLix.SYSATRABase("TalneVio LLC", "TalneVio")
+        Using cmd As New System.Data.SqlClient.SqlCommand("INSERT INTO tblDocuments (DocumentUC, DocumentDescription, DocumentTableUC_FK, DocumentRecordUC_FK, DocumentPath, DocumentIsLinkToComputer, DocumentDeleted, DocumentUseType_FK) VALUES (@uc, @logo, @table, 0, @file, 1, 0, 3)", db.GetConnection())
+            cmd.Parameters.AddWithValue("@uc", New Random().Next(100000000, 999999999))
+            cmd.Parameters.AddWithValue("@logo", logo)
+            cmd.Parameters.AddWithValue("@table", CInt(FenriLio.Enums.eTables.eLogosTable))
+            cmd.Parameters.AddWithValue("@file", file)
+            db.OpenConnection()
+            cmd.ExecuteNonQuery()
+            db.CloseConnection()
+        End Using
+        For Each size As String In {"halfpageinwidth", "halfpageinheight"}
+            Dim cell As New ExcelPictureCell("<</logo " & size & " - " & logo & "/>>")
+            GetType(SRBLDocumentFromTemplateCreation).GetMethod("ReplacePictureInExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                New SRBLDocumentFromTemplateCreation, {cell, cell, 0L, 0L, New SRBLImportExportBase.clsQualifierMatchCollection})
+            Assert.True(cell.Width > 0, size)
+            Assert.InRange(cell.Height, cell.Width * 0.75 - 1, cell.Width * 0.75 + 1)
+        Next
+    End Sub
 End Class
 
 ''' <summary>
