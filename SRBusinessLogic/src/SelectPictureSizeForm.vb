@@ -77,7 +77,7 @@ Public Class SelectPictureSizeForm
         availwidth = ScaleX(availwidth, unit, newunit)
         availheight = ScaleY(availheight, unit, newunit)
 
-        txtAmt.Text = ScaleX(CDbl(txtAmt.Text), unit, newunit)
+        If IsNumeric(txtAmt.Text) = True Then txtAmt.Text = ScaleX(CDbl(txtAmt.Text), unit, newunit)
 
         Dim oldunit As Enums.eScaleModeConstants = unit
         unit = newunit

@@ -54,7 +54,7 @@ Public Class SRBLDocumentFromTemplateCreationTests
         Assert.Equal("Dear Ada," & vbFormFeed & "Dear Ben,", File.ReadAllText(dir & "\Merged\Merge-BATCH.doc"))
     End Sub
     ' A picture's size chosen in the size dialog with Lock ratio off, 200 x 100 pixels, then shown in inches, is
-    ' still 200 x 100 pixels: the height is converted as well as the width.
+    ' still 200 x 100 pixels: the height is converted as well as the width, and an emptied step box is left empty.
     <Fact>
     Public Sub PictureSizeKeepsItsHeightWhenTheUnitChanges()
         Dim file As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N") & ".png")
@@ -70,6 +70,7 @@ Public Class SRBLDocumentFromTemplateCreationTests
                     CType(c("chkLockRatio"), CheckBox).Checked = False
                     c("txtWidth").Text = "200"
                     c("txtHeight").Text = "100"
+                    c("txtAmt").Text = ""
                     CType(c("optInches"), RadioButton).Checked = True
                     CType(c("cmdSelect"), Button).PerformClick()
                 End Sub
