@@ -70,7 +70,8 @@ Public Class SRBLAppointment
     Public Function GetCategoryList() As TalneVioDataSet
         Try
             Dim myDataSet As DataSet
-            myDataSet = objAppointment.GetAppointmentList()
+            objAppointment.SQL = "usp_GetAppointmentCategories"
+            myDataSet = objAppointment.GetDataSet("usp_GetAppointmentCategories")
             ' Set the table name
             myDataSet.Tables(0).TableName = "usp_GetAppointmentCategories"
 

@@ -75,6 +75,16 @@ Public Class SRBLUserSecurityTests
     End Sub
 End Class
 
+Public Class SRBLAppointmentTests
+    ' The category list is the installed categories (Vacation among them), not the appointments.
+    <Fact>
+    Public Sub CategoryListHoldsTheCategories()
+        SRBLCommissionsTests.UseStandIn()
+        Dim categories As DataTable = (New SRBLAppointment).GetCategoryList().Tables("usp_GetAppointmentCategories")
+        Assert.Single(categories.Select("CategoryName = 'Vacation'"))
+    End Sub
+End Class
+
 ''' <summary>
 ''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the program's
 ''' database installed.
