@@ -76,7 +76,7 @@ Partial Public Class SRBLImportExportBase
                 Case "number total units"
                     ret = prop.PropertyNumberTotalUnits
                 Case "owning entity name"
-                    ret = prop.PropertyOwningEntityABookUC_FK
+                    ret = (New SYSATRAAddressBook("TalneVio LLC", "TalneVio")).GetABookFileAsName(Val(prop.PropertyOwningEntityABookUC_FK))
                 Case "property type"
                     ret = GetLookupValue(eLogicalLookupTables.etblPropertyClassification, prop.PropertyClassificationUC_FK)
                 Case "room layout"

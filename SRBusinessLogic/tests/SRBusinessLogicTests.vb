@@ -85,6 +85,19 @@ Public Class SRBLAppointmentTests
     End Sub
 End Class
 
+Public Class SRBLImportExportBaseTests
+    ' A property's owning entity name field gives the entity's file-as name, not its key.
+    <Fact>
+    Public Sub OwningEntityNameIsTheEntitysName()
+        SRBLCommissionsTests.UseStandIn()
+        Dim uc As Integer = (New SRBLAddressBook).SaveContactInfo("", New ZallaLix.clsAddressBookEntity With {.FileAs = "Quill Holdings LLC"})
+        Dim matches As New SRBLImportExportBase.clsQualifierMatchCollection
+        matches.Add(New SRBLImportExportBase.clsQualifierMatch With {.qualifier = "property", .table = FenriLio.Enums.eTables.ePropertyTable,
+            .obj = New ZallaLix.clsProperty With {.PropertyOwningEntityABookUC_FK = CStr(uc)}})
+        Assert.Equal("Quill Holdings LLC", (New SRBLImportExportBase).GetFieldValue("<</property-owning entity name/>>", matches))
+    End Sub
+End Class
+
 ''' <summary>
 ''' Against the SQL Server stand-in that test.sh starts (its port in SQLSTUB_PORT) with the program's
 ''' database installed.
