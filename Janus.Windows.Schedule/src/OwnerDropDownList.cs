@@ -92,7 +92,7 @@ namespace Janus.Windows.Schedule
       // + 1 = 4.
       int firstRowTop = clientRectangle.Top - this.topIndex * this.itemHeight;
       int index = (y - firstRowTop) / this.itemHeight;
-      return (ScheduleAppointmentOwner) this.items[index];
+      return index < this.items.Count ? (ScheduleAppointmentOwner) this.items[index] : null;
     }
 
     protected override void OnDragOver(DragEventArgs e)
@@ -117,8 +117,10 @@ namespace Janus.Windows.Schedule
         }
         return;
       }
-      else if (point.Y >= this.Height - this.itemHeight && scheduleAppointmentOwner.Index < this.items.Count - 1)
+      else if (point.Y >= this.Height - this.itemHeight && scheduleAppointmentOwner != null && scheduleAppointmentOwner.Index < this.items.Count - 1)
       {
+        this.autoScrolling = true;
+        this.scrollUp = false;
         if (this.scrollTimer == null)
         {
           this.autoScrolling = true;

@@ -171,6 +171,43 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void OwnerListScrollsDownOverItsBottomRowAndHitsNoOwnerBelowItsLast()
+        {
+            // Nothing opens the owner list yet, so it is filled as DropOwnerList fills it: ten owners
+            // in 18-pixel rows, five of them shown inside a 1-pixel border.
+            for (int i = 0; i < 10; i++)
+                schedule.Owners.Add(i, "Owner " + i);
+            Type type = typeof(Schedule).Assembly.GetType("Janus.Windows.Schedule.OwnerDropDownList");
+            var list = (ScrollableBase)Activator.CreateInstance(type, true);
+            type.GetField("schedule", Private).SetValue(list, schedule);
+            type.GetField("formatStyle", Private).SetValue(list, new ScheduleFormatStyle());
+            type.GetField("itemHeight", Private).SetValue(list, 18);
+            type.GetProperty("Items").SetValue(list, new System.Collections.ArrayList(schedule.Owners.Cast<ScheduleAppointmentOwner>().ToArray()));
+            typeof(ScrollableBase).GetMethod("SetVScrollValues", Private).Invoke(list, new object[] { 0, 9, 5, 0 });
+            list.SetBounds(0, 0, 100, 92);
+            form.Controls.Add(list);
+            list.BringToFront();
+            Action<int> dragOver = y =>
+            {
+                Point p = list.PointToScreen(new Point(10, y));
+                type.GetMethod("OnDragOver", Private).Invoke(list, new object[] { new DragEventArgs(new DataObject("x"), 1, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move) });
+            };
+            // Resting on a middle row and then moving onto the bottom row scrolls the list down.
+            dragOver(30);
+            dragOver(30);
+            dragOver(85);
+            for (DateTime until = DateTime.Now.AddMilliseconds(700); DateTime.Now < until; System.Threading.Thread.Sleep(10))
+                Application.DoEvents();
+            Assert.True((int)type.GetField("topIndex", Private).GetValue(list) > 0);
+            // With two owners the rows below the second hit none.
+            type.GetProperty("Items").SetValue(list, new System.Collections.ArrayList(new[] { schedule.Owners[0], schedule.Owners[1] }));
+            type.GetMethod("OnMouseMove", Private).Invoke(list, new object[] { new MouseEventArgs(MouseButtons.None, 0, 10, 60, 0) });
+            Assert.Null(type.GetProperty("SelectedOwner", Private).GetValue(list));
+            dragOver(85);
+            type.GetMethod("OnDragLeave", Private).Invoke(list, new object[] { EventArgs.Empty });
+        }
+
+        [Fact]
         public void MovedAppointmentShowsInTheNewDay()
         {
             ScheduleAppointment a = new ScheduleAppointment(Day(4).AddHours(9), Day(4).AddHours(10), "A");
