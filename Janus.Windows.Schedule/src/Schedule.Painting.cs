@@ -667,11 +667,13 @@ namespace Janus.Windows.Schedule
 			// The changed reminder is due (again) at its new time.
 			sa.Reminder.SetFired(false);
 
-			// The appointment being changed is the one already armed, and its time may have moved
-			// later, so the pending reminder is dropped and every appointment is rescanned.
-			if(sa == reminderAppointment)
+			// The appointment being changed is the one already armed (or the series it is an occurrence
+			// of), and its time may have moved later, so the pending reminder is dropped and every
+			// appointment is rescanned.
+			if(reminderAppointment != null && (sa.MasterAppointment ?? sa) == (reminderAppointment.MasterAppointment ?? reminderAppointment))
 			{
 				reminderAppointment = null;
+				nextReminderTime = DateTime.MaxValue;
 				CheckNextReminder();
 				return;
 			}
@@ -1442,9 +1444,14 @@ namespace Janus.Windows.Schedule
 			if (suspendAppointmentEvents || !raiseAppointmentEvents)
 				return;
 
-			// Removing the appointment whose reminder is armed starts a rescan for the next one.
-			if (sa == reminderAppointment)
+			// Removing the appointment whose reminder is armed (or the series it is an occurrence of)
+			// starts a rescan for the next one.
+			if (reminderAppointment != null && (sa.MasterAppointment ?? sa) == (reminderAppointment.MasterAppointment ?? reminderAppointment))
+			{
+				reminderAppointment = null;
+				nextReminderTime = DateTime.MaxValue;
 				CheckNextReminder();
+			}
 
 			if (!sa.suppressRemovedEvent)
 			{
@@ -1520,8 +1527,8 @@ namespace Janus.Windows.Schedule
 			OnAppointmentChanged(e);
 
 			// Reminders are rescheduled only after handlers have run, and only for changes that
-			// can move the reminder time.
-			if (e.Appointment.Reminder.Enabled)
+			// can move the reminder time; turning a reminder off drops it if it is the one armed.
+			if (e.Appointment.Reminder.Enabled || e.PropertyChanged == AppointmentChange.ReminderEnabled)
 			{
 				switch (e.PropertyChanged)
 				{

@@ -171,6 +171,45 @@ namespace Janus.Windows.Schedule.Tests
         }
 
         [Fact]
+        public void ArmedReminderIsNotRaisedAfterItsAppointmentMovesLaterOrIsRemoved()
+        {
+            // Each reminder (15 minutes ahead) is due in two seconds. Then, each on a schedule of its
+            // own, an appointment starts an hour later, another is removed, a daily series starts an
+            // hour later, another series is removed, today's occurrence of a third starts an hour
+            // later, and one more appointment has its reminder turned off.
+            DateTime due = DateTime.Now.AddSeconds(2), start = due.AddMinutes(15);
+            var raised = new List<string>();
+            var schedules = new[] { new Schedule(), new Schedule(), new Schedule(), new Schedule(), schedule, new Schedule() };
+            var items = new ScheduleAppointment[6];
+            for (int i = 0; i < 6; i++)
+            {
+                items[i] = new ScheduleAppointment(start, start.AddHours(1), "Item " + i);
+                if (i >= 2 && i <= 4)
+                {
+                    items[i].RecurrencePattern = new RecurrencePattern();
+                    items[i].RecurrencePattern.RecurrenceType = RecurrenceType.Daily;
+                    items[i].RecurrencePattern.PatternStartDate = start.Date;
+                    items[i].RecurrencePattern.StartTime = start.TimeOfDay;
+                    items[i].RecurrencePattern.Duration = TimeSpan.FromHours(1);
+                }
+                schedules[i].Appointments.Add(items[i]);
+                schedules[i].Reminder += (s, e) => raised.Add(e.Appointment.Text);
+                items[i].Reminder.Enabled = true;
+            }
+            items[0].Move(start.AddHours(1), start.AddHours(2));
+            schedules[1].Appointments.Remove(items[1]);
+            items[2].Move(start.AddHours(1), start.AddHours(2));
+            schedules[3].Appointments.Remove(items[3]);
+            schedule.GetAppointmentsFromRange(new DateRange(start.Date, start.Date.AddDays(1))).First().Move(start.AddHours(1), start.AddHours(2));
+            items[5].Reminder.Enabled = false;
+            for (DateTime until = due.AddSeconds(1); DateTime.Now < until; System.Threading.Thread.Sleep(10))
+                Application.DoEvents();
+            foreach (Schedule other in schedules.Where(o => o != schedule))
+                other.Dispose();
+            Assert.Empty(raised);
+        }
+
+        [Fact]
         public void OwnerListScrollsDownOverItsBottomRowAndHitsNoOwnerBelowItsLast()
         {
             // Nothing opens the owner list yet, so it is filled as DropOwnerList fills it: ten owners
