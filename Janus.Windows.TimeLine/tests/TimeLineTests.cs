@@ -56,6 +56,16 @@ public class TimeLineTests : IDisposable
         Application.DoEvents();
     }
 
+    // A scale of count months per step, under a tier of years.
+    private void MonthSteps(int count)
+    {
+        timeLine.SuspendTimescaleValidation();
+        timeLine.BottomTier.Interval = TimeLineInterval.Month;
+        timeLine.BottomTier.Count = count;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
+        timeLine.ResumeTimescaleValidation();
+    }
+
     private TimeLineItem Item(string text)
     {
         foreach (TimeLineItem item in timeLine.Items)
@@ -305,11 +315,7 @@ public class TimeLineTests : IDisposable
     [Fact]
     public void GridLinesOfFiveMonthStepsFallOnTheStepsStarts()
     {
-        timeLine.SuspendTimescaleValidation();
-        timeLine.BottomTier.Interval = TimeLineInterval.Month;
-        timeLine.BottomTier.Count = 5;
-        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
-        timeLine.ResumeTimescaleValidation();
+        MonthSteps(5);
         timeLine.FirstDate = new DateTime(2026, 1, 1);
         timeLine.GridLines = GridLines.Vertical;
         timeLine.GridLineColor = Color.Red;
@@ -456,11 +462,7 @@ public class TimeLineTests : IDisposable
     [Fact]
     public void ADragSnappingToTwoMonthStepsGoesOnOutsideTheGrid()
     {
-        timeLine.SuspendTimescaleValidation();
-        timeLine.BottomTier.Interval = TimeLineInterval.Month;
-        timeLine.BottomTier.Count = 2;
-        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
-        timeLine.ResumeTimescaleValidation();
+        MonthSteps(2);
         Redraw();
         BindingFlags hidden = BindingFlags.NonPublic | BindingFlags.Instance;
         typeof(TimeLine).GetField("snapToGridLines", hidden).SetValue(timeLine, true);
