@@ -693,6 +693,7 @@ namespace Janus.Windows.ExplorerBar
             }
             if (this.verticalScrollBarMode == VerticalScrollBar.Never)
             {
+                this.scrollPosition = 0;
                 if (this.scrollBar.Visible)
                 {
                     this.scrollBar.Visible = false;
@@ -703,6 +704,7 @@ namespace Janus.Windows.ExplorerBar
             }
             else if (!this.scrollBar.Enabled && this.verticalScrollBarMode == VerticalScrollBar.Automatic)
             {
+                this.scrollPosition = 0;
                 if (this.scrollBar.Visible)
                 {
                     this.scrollBar.Visible = false;

@@ -230,5 +230,25 @@ namespace Janus.Windows.ExplorerBar.Tests
             ensure.Start();
             Assert.True(ensure.Join(5000));
         }
+
+        [Theory]
+        [InlineData(false)]
+        [InlineData(true)]
+        public void AScrolledMultiColumnBarShowsItsTopAgainOnceItsScrollBarHides(bool turnedOff)
+        {
+            bar.Columns = 2;
+            Paint();
+            int top = tasks.HeaderBounds.Top;
+            bar.Height = 40;
+            Paint();
+            bar.EnsureVisible(tasks.Items[1]);
+            Paint();
+            Assert.True(tasks.HeaderBounds.Top < top);
+            // Made tall enough for the whole content, or its scroll bar turned off.
+            if (turnedOff) bar.VerticalScrollBar = VerticalScrollBar.Never;
+            else bar.Height = 300;
+            Paint();
+            Assert.Equal(top, tasks.HeaderBounds.Top);
+        }
     }
 }
