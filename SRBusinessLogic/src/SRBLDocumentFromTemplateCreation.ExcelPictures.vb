@@ -83,8 +83,8 @@ Partial Public Class SRBLDocumentFromTemplateCreation
                 PicturePath = PickPictureForm.OpenForm(tableuc, recorduc, "Please select Picture #" & PicNum, DocsPath, False, "")
             End If
 
-            PictureLeftMargin = ScaleX(8.5, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels) - tempSheet.PageSetup.leftmargin - tempSheet.PageSetup.rightmargin
-            PictureTopMargin = ScaleY(11, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels) - tempSheet.PageSetup.topmargin - tempSheet.PageSetup.bottommargin
+            PictureLeftMargin = ScaleX(8.5, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels)
+            PictureTopMargin = ScaleY(11, eScaleModeConstants.vbInches, eScaleModeConstants.vbPixels)
             ' Orientation 1 is portrait. Otherwise the page sides swap.
             pictureWidthOnPage = IIf(tempSheet.PageSetup.orientation = 1, PictureLeftMargin, PictureTopMargin) - tempSheet.PageSetup.leftmargin - tempSheet.PageSetup.rightmargin
             pictureHeightOnPage = IIf(tempSheet.PageSetup.orientation = 1, PictureTopMargin, PictureLeftMargin) - tempSheet.PageSetup.topmargin - tempSheet.PageSetup.bottommargin

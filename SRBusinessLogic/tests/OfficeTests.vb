@@ -95,10 +95,8 @@ Public Class SRBLDocumentFromTemplateCreationTests
         End Sub
     End Class
 
-    ' A 400 x 300 logo placed in a sheet at half the page's width or height keeps its 4:3 shape. The picture code
-    ' is private and the Excel stand-in keeps no picture in the saved sheet, so it is called directly.
-    <Fact>
-    Public Sub SheetPictureAtHalfPageKeepsItsProportions()
+    ' A stored 400 x 300 company logo; its description is returned.
+    Private Shared Function SheetLogo() As String
         SRBLCommissionsTests.UseStandIn()
         Dim file As String = Path.Combine(Path.GetTempPath(), "OfficeTests" & Guid.NewGuid.ToString("N") & ".png")
         Using picture As New System.Drawing.Bitmap(400, 300)
@@ -115,13 +113,39 @@ Public Class SRBLDocumentFromTemplateCreationTests
             cmd.ExecuteNonQuery()
             db.CloseConnection()
         End Using
+        Return logo
+    End Function
+
+    ' The placeholder cell after its picture code has run. The picture code is private and the Excel stand-in keeps
+    ' no picture in the saved sheet, so it is called directly.
+    Private Shared Function Placed(ByVal cell As ExcelPictureCell) As ExcelPictureCell
+        GetType(SRBLDocumentFromTemplateCreation).GetMethod("ReplacePictureInExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            New SRBLDocumentFromTemplateCreation, {cell, cell, 0L, 0L, New SRBLImportExportBase.clsQualifierMatchCollection})
+        Return cell
+    End Function
+
+    ' A 400 x 300 logo placed in a sheet at half the page's width or height keeps its 4:3 shape.
+    <Fact>
+    Public Sub SheetPictureAtHalfPageKeepsItsProportions()
+        Dim logo As String = SheetLogo()
         For Each size As String In {"halfpageinwidth", "halfpageinheight"}
-            Dim cell As New ExcelPictureCell("<</logo " & size & " - " & logo & "/>>")
-            GetType(SRBLDocumentFromTemplateCreation).GetMethod("ReplacePictureInExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
-                New SRBLDocumentFromTemplateCreation, {cell, cell, 0L, 0L, New SRBLImportExportBase.clsQualifierMatchCollection})
+            Dim cell As ExcelPictureCell = Placed(New ExcelPictureCell("<</logo " & size & " - " & logo & "/>>"))
             Assert.True(cell.Width > 0, size)
             Assert.InRange(cell.Height, cell.Width * 0.75 - 1, cell.Width * 0.75 + 1)
         Next
+    End Sub
+
+    ' On a portrait sheet with 1-inch (72 point) margins, a logo at half the page in width and height takes half
+    ' of the page less its margins, each margin taken off once.
+    <Fact>
+    Public Sub SheetPictureAtHalfPageTakesOffTheMarginsOnce()
+        Dim cell As New ExcelPictureCell("<</logo halfpageinheightandwidth - " & SheetLogo() & "/>>")
+        cell.LeftMargin = 72 : cell.RightMargin = 72 : cell.TopMargin = 72 : cell.BottomMargin = 72
+        Placed(cell)
+        Dim width As Double = (SRBusinessLogic.Global.Functions.Misc.ScaleX(8.5, FenriLio.Enums.eScaleModeConstants.vbInches, FenriLio.Enums.eScaleModeConstants.vbPixels) - 144) / 2
+        Dim height As Double = (SRBusinessLogic.Global.Functions.Misc.ScaleY(11, FenriLio.Enums.eScaleModeConstants.vbInches, FenriLio.Enums.eScaleModeConstants.vbPixels) - 144) / 2
+        Assert.InRange(cell.Width, width - 1, width + 1)
+        Assert.InRange(cell.Height, height - 1, height + 1)
     End Sub
 End Class
 
