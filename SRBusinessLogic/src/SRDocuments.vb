@@ -132,7 +132,7 @@ Public Class SRBLToDos
     ''' </summary>
     Public Function UpdateTodo(ByVal ToDoUC As Int32, ByVal ToDoLayout As String, ByVal DismissReminders As Boolean, ByVal UserID_FK As String) As Boolean
         Try
-            objTodo.UpdateToDo(ToDoUC, ToDoLayout, DismissReminders, UserID_FK)
+            Return objTodo.UpdateToDo(ToDoUC, ToDoLayout, DismissReminders, UserID_FK)
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
         End Try

@@ -85,6 +85,18 @@ Public Class SRBLAppointmentTests
     End Sub
 End Class
 
+Public Class SRBLToDosTests
+    ' Dismissing a saved to-do's reminders with its layout, as the reminder window does, answers True.
+    <Fact>
+    Public Sub DismissingAToDosRemindersAnswersTrue()
+        SRBLCommissionsTests.UseStandIn()
+        Dim todo As New ZallaLix.clsToDos With {.ToDoItemUC = New Random().Next(100000, 999999), .Subject = "Call the lender", .ReminderPopup = True, .WhoEntered = "admin"}
+        Dim bl As New SRBLToDos
+        bl.SaveTodo(todo)
+        Assert.True(bl.UpdateTodo(todo.ToDoItemUC, "layout", True, "admin"))
+    End Sub
+End Class
+
 Public Class SRBLImportExportBaseTests
     ' A property's owning entity name field gives the entity's file-as name, not its key.
     <Fact>
