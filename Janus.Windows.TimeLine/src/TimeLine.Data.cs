@@ -737,13 +737,7 @@ namespace Janus.Windows.TimeLine
                         {
                             this.DataMember = info.BindingPath;
                         }
-                        // The member is stored only when a currency manager exists and the value
-                        // is non-empty. Otherwise startTimeMemberName is re-read from the member
-                        // already held.
-                        if (this.currencyManager != null && (!string.Empty.Equals(value)))
-                        {
-                            this.startTimeMember = info;
-                        }
+                        this.startTimeMember = info;
                         this.startTimeMemberName = this.startTimeMember.BindingField;
                         // Re-reading the items applies the new mapping. While the data source is
                         // changing, only the member is recorded and the reload waits.
@@ -775,8 +769,7 @@ namespace Janus.Windows.TimeLine
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 if (!info.Equals(this.endTimeMember))
                 {
-                    // Mirrors StartTimeMember, except that the member is always stored before the
-                    // reload.
+                    // Mirrors StartTimeMember.
                     if (!this.IsChangingDataSource)
                     {
                         if (this.DataMember == string.Empty)
@@ -813,8 +806,7 @@ namespace Janus.Windows.TimeLine
                 BindingMemberInfo info = new BindingMemberInfo(value);
                 if (!info.Equals(this.textMember))
                 {
-                    // Mirrors StartTimeMember, except that the member is always stored before the
-                    // reload.
+                    // Mirrors StartTimeMember.
                     if (!this.IsChangingDataSource)
                     {
                         if (this.DataMember == string.Empty)

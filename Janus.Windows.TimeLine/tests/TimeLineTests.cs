@@ -584,4 +584,18 @@ public class TimeLineTests : IDisposable
         typeof(TimeLineFilterCondition).GetMethod("UpdateConditionsValues", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(after, null);
         Assert.Equal(new DateTime(2026, 3, 3), after.Value1);
     }
+
+    // A TimeLine set up as a designer sets it up, its start member mapped while it is not yet
+    // bound, reads its items' start times.
+    [Fact]
+    public void AStartMemberMappedBeforeTheBindingIsRead()
+    {
+        TimeLine other = new TimeLine();
+        ((System.ComponentModel.ISupportInitialize)other).BeginInit();
+        other.DataSource = timeLine.DataSource;
+        other.StartTimeMember = "Start";
+        form.Controls.Add(other);
+        ((System.ComponentModel.ISupportInitialize)other).EndInit();
+        Assert.Equal(day, other.Items[0].StartTime);
+    }
 }
