@@ -517,10 +517,16 @@ namespace Janus.Windows.TimeLine
 		internal void InnerMove(int oldIndex, int newIndex)
 		{
 			// Goes through List, so the remove and insert hooks both run, renumbering the items
-			// and sending a Remove then an Add notification.
+			// and sending a Remove then an Add notification. The item only moves, so it gets back
+			// the owner, and in an internal list the index, that the remove hook cleared.
 			TimeLineItem item = (TimeLineItem)this.List[oldIndex];
+			TimeLineItemCollection owner = item.list;
+			int index = item.indexInCollection;
 			this.List.RemoveAt(oldIndex);
 			this.List.Insert(newIndex, item);
+			item.list = owner;
+			if (!isPublic)
+				item.indexInCollection = index;
 		}
 	}
 

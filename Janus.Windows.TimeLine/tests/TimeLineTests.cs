@@ -598,4 +598,16 @@ public class TimeLineTests : IDisposable
         ((System.ComponentModel.ISupportInitialize)other).EndInit();
         Assert.Equal(day, other.Items[0].StartTime);
     }
+
+    // An item whose row moves in a view sorted by start stays the TimeLine's, at its index.
+    [Fact]
+    public void AnItemWhoseRowMovesInASortedViewStaysTheTimeLines()
+    {
+        DataTable tasks = (DataTable)timeLine.DataSource;
+        timeLine.DataSource = new DataView(tasks, "", "Start", DataViewRowState.CurrentRows);
+        TimeLineItem plan = Item("Plan");
+        tasks.Rows[0]["Start"] = day.AddDays(7);
+        Assert.Same(timeLine, plan.TimeLine);
+        Assert.Equal(0, plan.Index);
+    }
 }
