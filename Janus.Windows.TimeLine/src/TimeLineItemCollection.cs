@@ -376,7 +376,10 @@ namespace Janus.Windows.TimeLine
 					}
 				}
 
-				((Janus.Windows.TimeLine.TimeLineItem)value).indexInCollection = index;
+				if (isPublic)
+					((Janus.Windows.TimeLine.TimeLineItem)value).indexInCollection = index;
+				else
+					((Janus.Windows.TimeLine.TimeLineItem)value).ownerIndex = index;
 
 				DoSetDirty((Janus.Windows.TimeLine.TimeLineItem)value, EditType.Add);
 				if (isPublic)

@@ -599,7 +599,8 @@ public class TimeLineTests : IDisposable
         Assert.Equal(day, other.Items[0].StartTime);
     }
 
-    // An item whose row moves in a view sorted by start stays the TimeLine's, at its index.
+    // An item whose row moves in a view sorted by start stays the TimeLine's, at its index, and
+    // reads its row.
     [Fact]
     public void AnItemWhoseRowMovesInASortedViewStaysTheTimeLines()
     {
@@ -609,5 +610,6 @@ public class TimeLineTests : IDisposable
         tasks.Rows[0]["Start"] = day.AddDays(7);
         Assert.Same(timeLine, plan.TimeLine);
         Assert.Equal(0, plan.Index);
+        Assert.Equal(day.AddDays(7), plan.StartTime);
     }
 }
