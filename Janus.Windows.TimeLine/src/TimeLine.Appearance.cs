@@ -378,9 +378,9 @@ namespace Janus.Windows.TimeLine
 				// and a negative fraction.
 				result = result.AddYears( ( int )f * BottomTier.Count );
 
-                // For Year, the whole part of f times Count adds years, and the fraction is taken
-                // as a share of the days in the year reached.
-                result = result.AddDays((double)((f - (int)f) * CultureInfo.CurrentCulture.Calendar.GetDaysInYear(result.Year)));
+                // For Year, the whole part of f times Count adds years, and the fraction times
+                // Count is taken as a share of the days in the year reached.
+                result = result.AddDays((double)((f - (int)f) * BottomTier.Count * CultureInfo.CurrentCulture.Calendar.GetDaysInYear(result.Year)));
 			}
 			else if ( BottomTier.Interval == TimeLineInterval.Month )
 			{
@@ -413,7 +413,7 @@ namespace Janus.Windows.TimeLine
 			{
 				date = date.AddYears( ( int )units * BottomTier.Count );
 
-				date = date.AddDays( ( units - ( int )units ) * CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year ) );
+				date = date.AddDays( ( units - ( int )units ) * BottomTier.Count * CultureInfo.CurrentCulture.Calendar.GetDaysInYear( date.Year ) );
 			}
 			else if ( BottomTier.Interval == TimeLineInterval.Month )
 			{

@@ -1149,11 +1149,11 @@ namespace Janus.Windows.TimeLine
 					}
 					if (DateTime.IsLeapYear(FirstDate.Year))
 					{
-						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 366f);
+						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 366f) / bottomTier.Count;
 					}
 					else
 					{
-						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 365f);
+						columnWidth -= (firstDate.DayOfYear - 1) * (intervalWidth / 365f) / bottomTier.Count;
 					}
 					break;
 				case TimeLineInterval.Day:

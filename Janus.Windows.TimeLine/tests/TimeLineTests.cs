@@ -612,4 +612,33 @@ public class TimeLineTests : IDisposable
         Assert.Equal(0, plan.Index);
         Assert.Equal(day.AddDays(7), plan.StartTime);
     }
+
+    // On a scale of two-year steps beginning mid-year, the step starting 2028 is drawn where an
+    // item starting then begins, and that point reads as its date.
+    [Fact]
+    public void TwoYearStepsFromMidYearLineUpWithTheItems()
+    {
+        DataTable tasks = (DataTable)timeLine.DataSource;
+        tasks.Rows[0]["Start"] = new DateTime(2028, 1, 1);
+        tasks.Rows[0]["End"] = new DateTime(2030, 1, 1);
+        timeLine.SuspendTimescaleValidation();
+        timeLine.BottomTier.Interval = TimeLineInterval.Year;
+        timeLine.BottomTier.Count = 2;
+        timeLine.MiddleTier.Interval = TimeLineInterval.Year;
+        timeLine.MiddleTier.Count = 10;
+        timeLine.ResumeTimescaleValidation();
+        timeLine.FirstDate = new DateTime(2026, 7, 1);
+        timeLine.GridLines = GridLines.Vertical;
+        timeLine.GridLineColor = Color.Red;
+        Redraw();
+        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
+        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
+        int y = timeLine.Height - 20, x = 5, plan = 0;
+        while (bitmap.GetPixel(x, y).ToArgb() != Color.Red.ToArgb())
+            x++;
+        while (RowOf("Plan", plan) < 0)
+            plan++;
+        Assert.InRange(plan - x, -2, 2);
+        Assert.InRange(timeLine.GetDateTimeAt(plan, y), new DateTime(2027, 12, 1), new DateTime(2028, 2, 1));
+    }
 }
