@@ -68,9 +68,9 @@ Partial Public Class frmReportWizard
         lblStatusCommentForProp.Visible = True
         grpStatus.Visible = True
         'default date range
-        cmbStatusChangedDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
-        cmbCurrentStatusChangedDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
-        cmbExpectedClosingDateTo.Value = CDate(System.DateTime.Now.Month & "/" & System.DateTime.Now.Day & "/" & System.DateTime.Now.Year & " 11:59:59 PM")
+        cmbStatusChangedDateTo.Value = System.DateTime.Today.Add(New TimeSpan(23, 59, 59))
+        cmbCurrentStatusChangedDateTo.Value = System.DateTime.Today.Add(New TimeSpan(23, 59, 59))
+        cmbExpectedClosingDateTo.Value = System.DateTime.Today.Add(New TimeSpan(23, 59, 59))
     End Sub
 
     Private Sub RefreshResidentialCommercial(ByVal residential As Boolean)

@@ -305,6 +305,31 @@ Public Class CommandTests
         Assert.DoesNotContain(shown, Function(row) row.Contains(names(1)))
     End Sub
 
+    ' Tools, Reports, Transactions in a day-first culture (en-GB): the wizard opens with its date ranges ending today.
+    <Fact>
+    Public Sub TheTransactionsReportEndsItsDatesTodayInADayFirstCulture()
+        LogInWithRights(True)
+        Dim ends As New List(Of Date)
+        Dim drive As New Dictionary(Of Type, Action(Of Form)) From {
+            {GetType(frmReportWizard), Sub(f)
+                                           For Each c As String In {"cmbStatusChangedDateTo", "cmbCurrentStatusChangedDateTo", "cmbExpectedClosingDateTo"}
+                                               ends.Add(CType(EventHandlerTests.Member(f, c), Janus.Windows.CalendarCombo.CalendarCombo).Value)
+                                           Next
+                                           f.Close()
+                                       End Sub}}
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Dim failed As List(Of String)
+        Try
+            failed = WindowsOpenTests.Failures(New Dictionary(Of String, Action) From {
+                {"Transactions", Sub() MenuItem("&Tools", "Reports", "Transactions").PerformClick()}}, drive)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.True(failed.Count = 0, String.Join(Environment.NewLine, failed))
+        Assert.Equal(Enumerable.Repeat(Date.Today.Add(New TimeSpan(23, 59, 59)), 3), ends)
+    End Sub
+
     ' The item of a window's command bar with the text given, as the user clicks it.
     Private Shared Sub ClickBarItem(ByVal window As Form, ByVal text As String)
         CType(EventHandlerTests.Member(window, "UiCommandBar1"), ToolStrip).Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = text).PerformClick()
