@@ -28,7 +28,7 @@ Public Class SRBLProperty
         dt = dba.GetDataTable
 
         If dt.Rows.Count > 0 Then
-            If dt.Rows(0)("PropertyClassTypeUC_FK") = 1 Then
+            If Val(dt.Rows(0)("PropertyClassTypeUC_FK") & "") = 1 Then
                 Return True
             Else
                 Return False

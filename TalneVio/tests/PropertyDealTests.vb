@@ -247,6 +247,19 @@ Public Class PropertyDealTests
         Next
     End Sub
 
+    ' A property kind with no class type (the database update adds the family houses so) is neither residential nor a
+    ' package, and a property of that kind is saved.
+    <Fact>
+    Public Sub APropertyKindWithoutClassTypeIsNoPackageAndItsPropertyIsSaved()
+        WindowsOpenTests.LogIn()
+        Dim kind As Integer = New Random().Next(100000, 999999)
+        TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblPropertyClassification (PropertyClassificationUC, PropertyClassificationType) VALUES (" & kind & ", 'Kind " & kind & "')")
+        Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Kind test " & kind, .PropertyClassificationUC_FK = CStr(kind)}
+        Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
+        Assert.Equal({False, False, False}, {TalneVio.Global.Functions.Properties.PropertyClassificationIsResidential(kind),
+            TalneVio.Global.Functions.Properties.PropertyClassificationIsPackage(kind), TalneVio.Global.Functions.Properties.PropertyIsPackage(CLng(prop.PropertyUC))})
+    End Sub
+
     ' Delete in a deal's processing schedule, which groups its steps by plan, removes the step the user picked and no
     ' other one.
     <Fact>

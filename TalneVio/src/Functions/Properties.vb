@@ -62,7 +62,7 @@ Public Class Properties
         d = Data.GetDataTable(s, False)
         If d.Rows.Count > 0 Then
             ' A class type key of 1 counts as residential.
-            If d.Rows(0).Item("PropertyClassTypeUC_FK") = 1 Then b = True
+            If Val(d.Rows(0).Item("PropertyClassTypeUC_FK") & "") = 1 Then b = True
         End If
         Return b
 
@@ -95,8 +95,8 @@ Public Class Properties
         s = "SELECT PropertyClassTypeUC_FK FROM tblPropertyClassification WHERE PropertyClassificationUC=" & PropertyClassificationUC
         d = Data.GetDataTable(s, False)
         If d.Rows.Count > 0 Then
-            ' Appending "" lets a null type compare as empty, so it never matches PackageComplex.
-            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.ePackage Then b = True
+            ' Val of "" (a null type) is 0, so a null type never matches ePackage.
+            If Val(d.Rows(0).Item("PropertyClassTypeUC_FK") & "") = FenriLio.Enums.ePropClassType.ePackage Then b = True
         End If
         Return b
 
@@ -112,12 +112,12 @@ Public Class Properties
         Dim d As DataTable
         Dim b As Boolean
 
-        s = "SELECT PropertyClassTypeUC_FK FROM tblPropertyClassification PC" & _
+        s = "SELECT PC.PropertyClassTypeUC_FK FROM tblPropertyClassification PC" & _
             " INNER JOIN tblProperty P ON P.PropertyClassificationUC_FK=PC.PropertyClassificationUC" & _
             " WHERE P.PropertyUC=" & PropertyUC
         d = Data.GetDataTable(s, False)
         If d.Rows.Count > 0 Then
-            If d.Rows(0).Item("PropertyClassTypeUC_FK") & "" = FenriLio.Enums.ePropClassType.ePackage Then b = True
+            If Val(d.Rows(0).Item("PropertyClassTypeUC_FK") & "") = FenriLio.Enums.ePropClassType.ePackage Then b = True
         End If
         Return b
 
