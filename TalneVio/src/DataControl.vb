@@ -81,6 +81,7 @@ Public Class DataControl
         If IsNothing(mDataSource) Then
             control.Enabled = False
         Else
+            control.Enabled = True
             control.DataBindings.Add(propertyName, mDataSource, dataMember)
         End If
     End Sub

@@ -61,4 +61,16 @@ Public Class GridViewTests
         Assert.Equal("Completed", saved.FindByFolderName("To Do").LayoutName)
     End Sub
 
+    ' A reading pane bound to a folder's data, then to none (its fields disabled), shows the next data it is bound to
+    ' in fields enabled again.
+    <Fact>
+    Public Sub AReadingPaneBoundToDataAgainHasItsFieldsEnabled()
+        Using pane As New PropertyDataControl
+            For Each data As DataSet In {New SRBusinessLogic.TalneVioDataSet, Nothing, New SRBusinessLogic.TalneVioDataSet}
+                pane.DataSource = data
+            Next
+            Assert.True(CType(EventHandlerTests.Member(pane, "txtFileAsName"), Control).Enabled)
+        End Using
+    End Sub
+
 End Class
