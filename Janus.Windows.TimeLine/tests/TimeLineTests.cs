@@ -66,6 +66,20 @@ public class TimeLineTests : IDisposable
         timeLine.ResumeTimescaleValidation();
     }
 
+    // The x of the first vertical grid line, drawn red, on the line at y.
+    private int FirstGridLineX(int y)
+    {
+        timeLine.GridLines = GridLines.Vertical;
+        timeLine.GridLineColor = Color.Red;
+        Redraw();
+        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
+        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
+        int x = 5;
+        while (bitmap.GetPixel(x, y).ToArgb() != Color.Red.ToArgb())
+            x++;
+        return x;
+    }
+
     private TimeLineItem Item(string text)
     {
         foreach (TimeLineItem item in timeLine.Items)
@@ -317,14 +331,7 @@ public class TimeLineTests : IDisposable
     {
         MonthSteps(5);
         timeLine.FirstDate = new DateTime(2026, 1, 1);
-        timeLine.GridLines = GridLines.Vertical;
-        timeLine.GridLineColor = Color.Red;
-        Redraw();
-        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
-        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
-        int y = timeLine.Height - 20, x = 5;
-        while (bitmap.GetPixel(x, y).ToArgb() != Color.Red.ToArgb())
-            x++;
+        int y = timeLine.Height - 20, x = FirstGridLineX(y);
         Assert.InRange(timeLine.GetDateTimeAt(x, y), new DateTime(2026, 2, 25), new DateTime(2026, 3, 5));
     }
 
@@ -628,14 +635,7 @@ public class TimeLineTests : IDisposable
         timeLine.MiddleTier.Count = 10;
         timeLine.ResumeTimescaleValidation();
         timeLine.FirstDate = new DateTime(2026, 7, 1);
-        timeLine.GridLines = GridLines.Vertical;
-        timeLine.GridLineColor = Color.Red;
-        Redraw();
-        Bitmap bitmap = new Bitmap(timeLine.Width, timeLine.Height);
-        timeLine.DrawToBitmap(bitmap, new Rectangle(0, 0, timeLine.Width, timeLine.Height));
-        int y = timeLine.Height - 20, x = 5, plan = 0;
-        while (bitmap.GetPixel(x, y).ToArgb() != Color.Red.ToArgb())
-            x++;
+        int y = timeLine.Height - 20, x = FirstGridLineX(y), plan = 0;
         while (RowOf("Plan", plan) < 0)
             plan++;
         Assert.InRange(plan - x, -2, 2);
