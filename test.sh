@@ -25,7 +25,12 @@ fi
 [ -f stubs/setup-test-services.sh ] && source stubs/setup-test-services.sh
 trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done' EXIT
 
-mono "$runner" "${dlls[@]}" -noshadow -parallel none -nologo -xml .testrun/results.xml
+# Mono finalizes every object of a test assembly's AppDomain when it unloads it; freeing System.Drawing's fonts there
+# has crashed libgdiplus (a double free), and Mono's crash report then hung. The domains stay loaded
+# (MONO_NO_UNLOAD), and a run that hangs all the same is stopped.
+export MONO_NO_UNLOAD=1
+rm -f .testrun/results.xml
+timeout -k 30 2700 mono "$runner" "${dlls[@]}" -noshadow -parallel none -nologo -xml .testrun/results.xml
 rc=$?
 passed=$(grep -o 'result="Pass"' .testrun/results.xml 2>/dev/null | wc -l)
 failed=$(grep -o 'result="Fail"' .testrun/results.xml 2>/dev/null | wc -l)
