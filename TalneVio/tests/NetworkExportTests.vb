@@ -26,7 +26,7 @@ Public Class NetworkExportTests
     End Function
 
     ' A value the program's database gives for a query with parameters @p0, @p1, ...
-    Private Shared Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As Object
+    Friend Shared Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As Object
         Dim command As New SqlClient.SqlCommand(sql)
         For i As Integer = 0 To values.Length - 1
             command.Parameters.AddWithValue("@p" & i, values(i))

@@ -253,7 +253,7 @@ Public Class PropertyDealTests
     Public Sub APropertyKindWithoutClassTypeIsNoPackageAndItsPropertyIsSaved()
         WindowsOpenTests.LogIn()
         Dim kind As Integer = New Random().Next(100000, 999999)
-        TalneVio.Global.Functions.Data.ExecuteSql("INSERT INTO tblPropertyClassification (PropertyClassificationUC, PropertyClassificationType) VALUES (" & kind & ", 'Kind " & kind & "')")
+        NetworkExportTests.Scalar("INSERT INTO tblPropertyClassification (PropertyClassificationUC, PropertyClassificationType) VALUES (@p0, @p1)", kind, "Kind " & kind)
         Dim prop As New ZallaLix.clsProperty With {.PropertyFileAsName = "Kind test " & kind, .PropertyClassificationUC_FK = CStr(kind)}
         Assert.True((New SRBusinessLogic.SRBLProperty).SaveProperty(prop))
         Assert.Equal({False, False, False}, {TalneVio.Global.Functions.Properties.PropertyClassificationIsResidential(kind),
